@@ -1,0 +1,75 @@
+Namespace DevEx
+Partial Class frmAssiAnalysis
+    Inherits Standard.Controls.DevEx.frmBase
+
+    Friend WithEvents WizardControl As Standard.Controls.DevEx.WizardEx
+    Friend WithEvents Page_Datasource As DevExpress.XtraWizard.WizardPage
+    Friend WithEvents lcDatasource As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents optFilter As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents optDataBase As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents optNeuesDiagramm As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents optAddSerieToChart As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents rootDatasource As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents grpDatasource As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents itemFilter As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemDataBase As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemNeuesDiagramm As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemAddSerieToChart As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents leerDatasource As DevExpress.XtraLayout.EmptySpaceItem
+    Friend WithEvents Page_Rasterfrequenz As DevExpress.XtraWizard.WizardPage
+    Friend WithEvents lcRasterfrequenz As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents cboBundesland As Standard.GIS.Controls.DevEx.Combo_Bundesland
+    Friend WithEvents cboArtenTyp As Standard.Controls.DevEx.EingabeComboListBox
+    Friend WithEvents cboRasterIntersectsMode As Standard.Controls.DevEx.EingabeComboListBox
+    Friend WithEvents txtStartZeitraum1 As Standard.Controls.DevEx.EingabeText
+    Friend WithEvents txtStartZeitraum2 As Standard.Controls.DevEx.EingabeText
+    Friend WithEvents txtStartZeitraum3 As Standard.Controls.DevEx.EingabeText
+    Friend WithEvents txtStartZeitraum4 As Standard.Controls.DevEx.EingabeText
+    Friend WithEvents chkJoinSynonymeRasterfrequenz As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents rootRasterfrequenz As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents grpRasterfrequenz As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents itemBundesland As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemArtenTyp As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemRasterIntersectsMode As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemStartZeitraum1 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemStartZeitraum2 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemStartZeitraum3 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemStartZeitraum4 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemJoinSynonymeRasterfrequenz As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents leerRasterfrequenz As DevExpress.XtraLayout.EmptySpaceItem
+    Friend WithEvents Page_GroupList As DevExpress.XtraWizard.WizardPage
+    Friend WithEvents lcGroupList As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents chkAutor As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkArtengruppe As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkFamily As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkSystemCode As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkEuring As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkSchutzstatus As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkSysCode As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkBeobachter As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkHerkunft As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkReproduktion As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkQuartiertyp As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkNachweisdaten As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkNachweisjahre As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkLetzterFund As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkPullus As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents rootGroupList As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents grpGroupList As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents grpFelderLinks As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents itemAutor As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemArtengruppe As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemFamily As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemSystemCode As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemEuring As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemSchutzstatus As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemSysCode As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents leerFelderLinks As DevExpress.XtraLayout.EmptySpaceItem
+    Friend WithEvents grpFelderRechts As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents itemBeobachter As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemHerkunft As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemReproduktion As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemQuartiertyp As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemNachweisdaten As DevExpress.XtraLayout.LayoutControlItem
+End Class
+End Namespace

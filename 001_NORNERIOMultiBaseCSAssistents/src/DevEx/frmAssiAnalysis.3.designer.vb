@@ -1,0 +1,71 @@
+Namespace DevEx
+Partial Class frmAssiAnalysis
+    Inherits NORNERIO.Standard.Controls.DevEx.frmBase
+
+    Friend WithEvents itemNachweisjahre As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemLetzterFund As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemPullus As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents Page_GroupListOptions As DevExpress.XtraWizard.WizardPage
+    Friend WithEvents lcGroupListOptions As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents chkJoinSynonymeGroupList As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents rootGroupListOptions As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents grpGroupListOptions As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents itemJoinSynonymeGroupList As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents leerGroupListOptions As DevExpress.XtraLayout.EmptySpaceItem
+    Friend WithEvents Page_RasterAuswertung As DevExpress.XtraWizard.WizardPage
+    Friend WithEvents lcRasterAuswertung As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents cboRaster_Raster As NORNERIO.Standard.Controls.DevEx.EingabeComboListBox
+    Friend WithEvents cboRasterGenauigkeit_Raster As NORNERIO.Standard.Controls.DevEx.EingabeComboListBox
+    Friend WithEvents cboBundesland_Raster As NORNERIO.Standard.GIS.Controls.DevEx.Combo_Bundesland
+    Friend WithEvents chkJoinSynonymeRasterliste As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents rootRasterAuswertung As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents grpRasterAuswertung As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents itemRaster_Raster As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemRasterGenauigkeit_Raster As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemBundesland_Raster As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemJoinSynonymeRasterliste As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents leerRasterAuswertung As DevExpress.XtraLayout.EmptySpaceItem
+    Friend WithEvents Page_Orogramm As DevExpress.XtraWizard.WizardPage
+    Friend WithEvents lcOrogramm As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents txtMinHeight As NORNERIO.Standard.Controls.DevEx.EingabeText
+    Friend WithEvents txtMaxHeight As NORNERIO.Standard.Controls.DevEx.EingabeText
+    Friend WithEvents txtStepHeight As NORNERIO.Standard.Controls.DevEx.EingabeText
+    Friend WithEvents chkHeightShowLower As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkHeightShowHeigher As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkHeightShowNoValue As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents rootOrogramm As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents grpOrogramm As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents itemMinHeight As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemMaxHeight As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemStepHeight As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemHeightShowLower As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemHeightShowHeigher As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemHeightShowNoValue As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents leerOrogramm As DevExpress.XtraLayout.EmptySpaceItem
+    Friend WithEvents Page_ShapeFile As DevExpress.XtraWizard.WizardPage
+    Friend WithEvents lcShapeFile As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents txtShapeFile As NORNERIO.Standard.Controls.DevEx.EingabeTextButton
+    Friend WithEvents cboEPSGShape As NORNERIO.Standard.GIS.Controls.DevEx.Combo_EPSG
+    Friend WithEvents txtShapeField As NORNERIO.Standard.Controls.DevEx.Eingabe
+    Friend WithEvents rootShapeFile As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents grpShapeFile As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents itemShapeFile As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemEPSGShape As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemShapeField As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents leerShapeFile As DevExpress.XtraLayout.EmptySpaceItem
+    Friend WithEvents Page_ShapeElements As DevExpress.XtraWizard.WizardPage
+    Friend WithEvents lcShapeElements As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents lstGebietsliste_ShapeElements As DevExpress.XtraEditors.CheckedListBoxControl
+    Friend WithEvents lblShapeElementsStatus As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents rootShapeElements As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents grpShapeElements As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents itemShapeElementsListe As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemShapeElementsStatus As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents Page_ShapeFields As DevExpress.XtraWizard.WizardPage
+    Friend WithEvents lcShapeFields As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents lstGebietsliste_ShapeFields As DevExpress.XtraEditors.CheckedListBoxControl
+    Friend WithEvents lblShapeFieldsStatus As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents rootShapeFields As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents grpShapeFields As DevExpress.XtraLayout.LayoutControlGroup
+End Class
+End Namespace

@@ -1,0 +1,76 @@
+Namespace DevEx
+    Partial Class frmAssiExportShape
+        Inherits NORNERIO.Standard.Controls.DevEx.frmBase
+
+        Friend WithEvents lcBatBase As DevExpress.XtraLayout.LayoutControl
+        Friend WithEvents chkBatBase_Zentralpunkt As DevExpress.XtraEditors.CheckEdit
+        Friend WithEvents txtBatBase_ZentralX As NORNERIO.Standard.Controls.DevEx.Eingabe
+        Friend WithEvents txtBatBase_ZentralY As NORNERIO.Standard.Controls.DevEx.Eingabe
+        Friend WithEvents txtBatBase_Exportmodus As NORNERIO.Standard.Controls.DevEx.Eingabe
+        Friend WithEvents chkBatBase_UseAllDataFromRingnummer As DevExpress.XtraEditors.CheckEdit
+        Friend WithEvents txtBatBase_OrtstypAggregieren As NORNERIO.Standard.Controls.DevEx.FilterTextBox
+        Friend WithEvents rootBatBase As DevExpress.XtraLayout.LayoutControlGroup
+        Friend WithEvents grpZentralpunkt As DevExpress.XtraLayout.LayoutControlGroup
+        Friend WithEvents itemBatBaseZentralpunkt As DevExpress.XtraLayout.LayoutControlItem
+        Friend WithEvents itemBatBaseZentralX As DevExpress.XtraLayout.LayoutControlItem
+        Friend WithEvents itemBatBaseZentralY As DevExpress.XtraLayout.LayoutControlItem
+        Friend WithEvents grpBatBaseOptionen As DevExpress.XtraLayout.LayoutControlGroup
+        Friend WithEvents itemBatBaseExportmodus As DevExpress.XtraLayout.LayoutControlItem
+        Friend WithEvents itemBatBaseUseAllData As DevExpress.XtraLayout.LayoutControlItem
+        Friend WithEvents itemBatBaseOrtstyp As DevExpress.XtraLayout.LayoutControlItem
+        Friend WithEvents leerBatBase As DevExpress.XtraLayout.EmptySpaceItem
+        Friend WithEvents Page_Properties_Herausgabe As DevExpress.XtraWizard.WizardPage
+        Friend WithEvents lcHerausgabe As DevExpress.XtraLayout.LayoutControl
+        Friend WithEvents chkUseVerwendung As DevExpress.XtraEditors.CheckEdit
+        Friend WithEvents chkUseHerausgabe As DevExpress.XtraEditors.CheckEdit
+        Friend WithEvents chkExportBehoerdenintern As DevExpress.XtraEditors.CheckEdit
+        Friend WithEvents rootHerausgabe As DevExpress.XtraLayout.LayoutControlGroup
+        Friend WithEvents grpHerausgabe As DevExpress.XtraLayout.LayoutControlGroup
+        Friend WithEvents itemUseVerwendung As DevExpress.XtraLayout.LayoutControlItem
+        Friend WithEvents itemUseHerausgabe As DevExpress.XtraLayout.LayoutControlItem
+        Friend WithEvents itemExportBehoerdenintern As DevExpress.XtraLayout.LayoutControlItem
+        Friend WithEvents leerHerausgabe As DevExpress.XtraLayout.EmptySpaceItem
+        Friend WithEvents Page_Properties_Verbreitungsgebiet As DevExpress.XtraWizard.WizardPage
+        Friend WithEvents lcVerbreitung As DevExpress.XtraLayout.LayoutControl
+        Friend WithEvents cboBuffer As NORNERIO.Standard.Controls.DevEx.Eingabe
+        Friend WithEvents rootVerbreitung As DevExpress.XtraLayout.LayoutControlGroup
+        Friend WithEvents grpVerbreitung As DevExpress.XtraLayout.LayoutControlGroup
+        Friend WithEvents itemBuffer As DevExpress.XtraLayout.LayoutControlItem
+        Friend WithEvents leerVerbreitung As DevExpress.XtraLayout.EmptySpaceItem
+        Friend WithEvents Page_Raster As DevExpress.XtraWizard.WizardPage
+        Friend WithEvents lcRaster As DevExpress.XtraLayout.LayoutControl
+        Friend WithEvents cboRaster_Raster As NORNERIO.Standard.Controls.DevEx.Eingabe
+        Friend WithEvents cboRasterGenauigkeit_Raster As NORNERIO.Standard.Controls.DevEx.Eingabe
+        Friend WithEvents cboRasterModus_Raster As NORNERIO.Standard.Controls.DevEx.Eingabe
+        Friend WithEvents rootRaster As DevExpress.XtraLayout.LayoutControlGroup
+        Friend WithEvents grpRasterauswahl As DevExpress.XtraLayout.LayoutControlGroup
+        Friend WithEvents itemRasterRaster As DevExpress.XtraLayout.LayoutControlItem
+        Friend WithEvents itemRasterGenauigkeit As DevExpress.XtraLayout.LayoutControlItem
+        Friend WithEvents itemRasterModus As DevExpress.XtraLayout.LayoutControlItem
+        Friend WithEvents leerRaster As DevExpress.XtraLayout.EmptySpaceItem
+        Friend WithEvents Page_Raster_Beobachtungen As DevExpress.XtraWizard.WizardPage
+        Friend WithEvents lcRasterBeobachtungen As DevExpress.XtraLayout.LayoutControl
+        Friend WithEvents cboRasterGenauigkeit_Beobachtungen As NORNERIO.Standard.Controls.DevEx.Eingabe
+        Friend WithEvents opt_LowToleranz_NoExport As DevExpress.XtraEditors.CheckEdit
+        Friend WithEvents opt_LowToleranz_UseBeobachtung As DevExpress.XtraEditors.CheckEdit
+        Friend WithEvents opt_LowToleranz_UseRasterGenauigkeit As DevExpress.XtraEditors.CheckEdit
+        Friend WithEvents rootRasterBeobachtungen As DevExpress.XtraLayout.LayoutControlGroup
+        Friend WithEvents grpRasterungBeobachtungen As DevExpress.XtraLayout.LayoutControlGroup
+        Friend WithEvents itemRasterGenauigkeitBeobachtungen As DevExpress.XtraLayout.LayoutControlItem
+        Friend WithEvents grpLowToleranz As DevExpress.XtraLayout.LayoutControlGroup
+        Friend WithEvents itemLowToleranzNoExport As DevExpress.XtraLayout.LayoutControlItem
+        Friend WithEvents itemLowToleranzUseBeobachtung As DevExpress.XtraLayout.LayoutControlItem
+        Friend WithEvents itemLowToleranzUseRaster As DevExpress.XtraLayout.LayoutControlItem
+        Friend WithEvents leerRasterBeobachtungen As DevExpress.XtraLayout.EmptySpaceItem
+        Friend WithEvents Page_Samson As DevExpress.XtraWizard.WizardPage
+        Friend WithEvents lcSamson As DevExpress.XtraLayout.LayoutControl
+        Friend WithEvents txtJahrSamson As NORNERIO.Standard.Controls.DevEx.Eingabe
+        Friend WithEvents chkSamsonUseBeobachtungen As DevExpress.XtraEditors.CheckEdit
+        Friend WithEvents chkSamsonUseBewertungen As DevExpress.XtraEditors.CheckEdit
+        Friend WithEvents rootSamson As DevExpress.XtraLayout.LayoutControlGroup
+        Friend WithEvents grpSamson As DevExpress.XtraLayout.LayoutControlGroup
+        Friend WithEvents itemJahrSamson As DevExpress.XtraLayout.LayoutControlItem
+        Friend WithEvents itemSamsonBeobachtungen As DevExpress.XtraLayout.LayoutControlItem
+        Friend WithEvents itemSamsonBewertungen As DevExpress.XtraLayout.LayoutControlItem
+    End Class
+End Namespace

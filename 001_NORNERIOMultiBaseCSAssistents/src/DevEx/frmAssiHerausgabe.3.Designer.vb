@@ -1,0 +1,69 @@
+Namespace DevEx
+Partial Class frmAssiHerausgabe
+    Inherits Global.NORNERIO.Standard.Controls.DevEx.frmBase
+
+    Friend WithEvents cboAddBuffer As NORNERIO.Standard.Controls.DevEx.Eingabe
+    Friend WithEvents cboBuffer As NORNERIO.Standard.Controls.DevEx.Eingabe
+    Friend WithEvents rootPuffer As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents grpPuffer As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents itemAddBuffer As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemBuffer As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents leerPuffer As DevExpress.XtraLayout.EmptySpaceItem
+    Friend WithEvents Page_Artenauswahl As DevExpress.XtraWizard.WizardPage
+    Friend WithEvents lcArtenauswahl As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents cboArtenModus As NORNERIO.Standard.Controls.DevEx.EingabeComboListBox
+    Friend WithEvents cmdArtenAddArt As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents cmdArtenAddArtengruppe As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents cmdArtenAddSchutzstatus As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents cmdArtenAddStoerungsempfindliche As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents lstArten As NORNERIO.Standard.Controls.DevEx.ListBoxEx
+    Friend WithEvents rootArtenauswahl As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents grpFiltermodus As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents itemArtenModus As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents grpHinzufuegen As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents itemAddArt As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemAddArtengruppe As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemAddSchutzstatus As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemAddStoerungsempfindliche As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents leerHinzufuegen As DevExpress.XtraLayout.EmptySpaceItem
+    Friend WithEvents grpFilterelemente As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents itemArtenListe As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents Page_Eigenschaften As DevExpress.XtraWizard.WizardPage
+    Friend WithEvents lcEigenschaften As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents cboMinTolerance As NORNERIO.Standard.Controls.DevEx.EingabeComboListBox
+    Friend WithEvents txtStartJahr As NORNERIO.Standard.Controls.DevEx.EingabeText
+    Friend WithEvents txtEndJahr As NORNERIO.Standard.Controls.DevEx.EingabeText
+    Friend WithEvents chkHerausgabe As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkVerwendung_KeineHerausgabe As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkVerwendung_Reduziert As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents rootEigenschaften As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents grpWeitereFilter As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents itemMinTolerance As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemStartJahr As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemEndJahr As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents grpWeitereHerausgabe As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents itemHerausgabe As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemVerwendungKeine As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemVerwendungReduziert As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents leerEigenschaften As DevExpress.XtraLayout.EmptySpaceItem
+    Friend WithEvents Page_Ausgabepfad As DevExpress.XtraWizard.WizardPage
+    Friend WithEvents lcAusgabe As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents txtAusgabePath As NORNERIO.Standard.Controls.DevEx.EingabeTextButton
+    Friend WithEvents cboFormatShapeFile As NORNERIO.Standard.Controls.DevEx.Eingabe
+    Friend WithEvents cboFormatMBCS As NORNERIO.Standard.Controls.DevEx.Eingabe
+    Friend WithEvents cboEPSGExport As NORNERIO.Standard.GIS.Controls.DevEx.Combo_EPSG
+    Friend WithEvents rootAusgabe As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents grpAusgabe As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents itemAusgabePath As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemFormatShapeFile As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemFormatMBCS As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemEPSGExport As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents leerAusgabe As DevExpress.XtraLayout.EmptySpaceItem
+    Friend WithEvents Page_Zusammenfassung As DevExpress.XtraWizard.WizardPage
+    Friend WithEvents lcZusammenfassung As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents ListInfo As NORNERIO.Standard.Controls.ListInfo
+    Friend WithEvents rootZusammenfassung As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents grpZusammenfassung As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents itemListInfo As DevExpress.XtraLayout.LayoutControlItem
+End Class
+End Namespace

@@ -1,0 +1,71 @@
+Namespace DevEx
+Partial Class frmAssiImportMBCS
+    Inherits NORNERIO.Standard.Controls.DevEx.frmBase
+
+    Friend WithEvents WizardControl As NORNERIO.Standard.Controls.DevEx.WizardEx
+    Friend WithEvents Page_MBCS_Storage As DevExpress.XtraWizard.WizardPage
+    Friend WithEvents lcStorage As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents txt_ID_Storage As NORNERIO.Standard.Controls.DevEx.EingabeText
+    Friend WithEvents txt_Storage_Password As NORNERIO.Standard.Controls.DevEx.EingabePassword
+    Friend WithEvents rootStorage As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents grpStorage As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents itemIDStorage As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemStoragePassword As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents leerStorage As DevExpress.XtraLayout.EmptySpaceItem
+    Friend WithEvents Page_ImportDataBaseProperties As DevExpress.XtraWizard.WizardPage
+    Friend WithEvents lcDBProperties As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents GridGrouping As NORNERIO.Standard.Controls.DevEx.GridEx
+    Friend WithEvents rootDBProperties As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents grpDBProperties As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents itemGridGrouping As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents Page_ImportFilter As DevExpress.XtraWizard.WizardPage
+    Friend WithEvents lcImportFilter As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents cboFilter_ID_AddIn As NORNERIO.Standard.Controls.DevEx.Eingabe
+    Friend WithEvents cboFilter_GUID_Herkunft As NORNERIO.Standard.Controls.DevEx.Eingabe
+    Friend WithEvents cboFilter_ID_Qualitaet As NORNERIO.Standard.Controls.DevEx.Eingabe
+    Friend WithEvents txtFilter_SQL As DevExpress.XtraEditors.MemoEdit
+    Friend WithEvents lblFilter_Datensaetze_Anzahl As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents cmdFilterReset As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents rootImportFilter As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents grpImportFilter As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents itemFilterAddIn As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemFilterHerkunft As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemFilterQualitaet As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemFilterSQL As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents grpFilterFuss As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents itemFilterAnzahl As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemFilterReset As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents Page_MasterData As DevExpress.XtraWizard.WizardPage
+    Friend WithEvents lcMasterData As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents chkAllBeobachter As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkAllHerkunft As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkAllSammlung As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkAllAtlas As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkAllOrte As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkAllRegionen As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkAllLiteratur As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkDisableNewOrte As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents rootMasterData As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents grpMasterData As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents itemAllBeobachter As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemAllHerkunft As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemAllSammlung As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemAllAtlas As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemAllOrte As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemAllRegionen As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemAllLiteratur As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents grpNeueOrte As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents itemDisableNewOrte As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents Page_ImportProperties As DevExpress.XtraWizard.WizardPage
+    Friend WithEvents lcImportProperties As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents chkChangedBeobachtungen As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkNewDetails As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkChangedDetails As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkDeleteDetails As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkChangedGUIDHerkunft As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkChangedOrte As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkNewOrtsdetails As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkChangedOrtsdetails As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkDeleteOrtsdetails As DevExpress.XtraEditors.CheckEdit
+End Class
+End Namespace

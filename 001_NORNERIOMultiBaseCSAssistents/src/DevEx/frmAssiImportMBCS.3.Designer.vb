@@ -1,0 +1,73 @@
+Namespace DevEx
+Partial Class frmAssiImportMBCS
+    Inherits NORNERIO.Standard.Controls.DevEx.frmBase
+
+    Friend WithEvents chkChangedRegionen As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkChangedAufnahmen As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkChangedBeobachter As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkChangedHerkunft As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkChangedAtlas As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkChangedSammlung As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkChangedLiteratur As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkChangedFFHBewertung As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents rootImportProperties As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents grpAenderungen As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents itemChangedBeobachtungen As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents grpDetailsStufe2 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents itemNewDetails As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemChangedDetails As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents grpDetailsStufe3 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents itemDeleteDetails As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents grpHerkunftStufe2 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents itemChangedGUIDHerkunft As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemChangedOrte As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents grpOrtsdetailsStufe2 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents itemNewOrtsdetails As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemChangedOrtsdetails As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents grpOrtsdetailsStufe3 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents itemDeleteOrtsdetails As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemChangedRegionen As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemChangedAufnahmen As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemChangedBeobachter As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemChangedHerkunft As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemChangedAtlas As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemChangedSammlung As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemChangedLiteratur As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemChangedFFHBewertung As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents Page_ChangedMode As DevExpress.XtraWizard.WizardPage
+    Friend WithEvents lcChangedMode As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents optChangedAll As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents optChangedNewer As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents lblChangedMode As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents rootChangedMode As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents grpChangedMode As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents itemChangedAll As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemChangedNewer As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemChangedModeText As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents leerChangedMode As DevExpress.XtraLayout.EmptySpaceItem
+    Friend WithEvents Page_FFHDaten As DevExpress.XtraWizard.WizardPage
+    Friend WithEvents lcFFHDaten As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents chkImportFFHData As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkFFHZeitraum As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents cboFFHZeitraumVon As NORNERIO.Standard.Controls.DevEx.Eingabe
+    Friend WithEvents cboFFHZeitraumBis As NORNERIO.Standard.Controls.DevEx.Eingabe
+    Friend WithEvents chkFFHArten As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkFFHLRT As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents rootFFHDaten As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents grpFFHDaten As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents itemImportFFHData As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents grpZeitraumZeile As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents itemFFHZeitraum As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemFFHZeitraumVon As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemFFHZeitraumBis As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemFFHArten As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemFFHLRT As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents leerFFHDaten As DevExpress.XtraLayout.EmptySpaceItem
+    Friend WithEvents Page_FFHDaten_Arten As DevExpress.XtraWizard.WizardPage
+    Friend WithEvents lcFFHArten As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents lstFFHArten As Standard.Controls.DevEx.ListBoxEx
+    Friend WithEvents rootFFHArten As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents grpFFHArten As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents itemFFHArtenListe As DevExpress.XtraLayout.LayoutControlItem
+End Class
+End Namespace

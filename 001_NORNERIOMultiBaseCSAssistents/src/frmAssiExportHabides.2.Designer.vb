@@ -1,0 +1,54 @@
+Partial Class frmAssiExportHabides
+    Inherits ComponentFactory.Krypton.Toolkit.KryptonForm
+
+    Friend WithEvents StepWizardControl As AeroWizard.StepWizardControl
+    Friend WithEvents PageSpecies As AeroWizard.WizardPage
+    Friend WithEvents PageRegions As AeroWizard.WizardPage
+    Friend WithEvents PageActivities As AeroWizard.WizardPage
+    Friend WithEvents PageMethods As AeroWizard.WizardPage
+    Friend WithEvents PageReasons As AeroWizard.WizardPage
+    Friend WithEvents PageCountLicensed As AeroWizard.WizardPage
+    Friend WithEvents PageCountTaken As AeroWizard.WizardPage
+    Friend WithEvents PageCountPopulation As AeroWizard.WizardPage
+    Friend WithEvents PageDetails As AeroWizard.WizardPage
+    Friend WithEvents PageRemark As AeroWizard.WizardPage
+    Friend WithEvents PageFile As AeroWizard.WizardPage
+    Friend WithEvents txtFileName As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents cmdAddSpecies As ComponentFactory.Krypton.Toolkit.ButtonSpecAny
+    Friend WithEvents cmdRemoveSpecies As ComponentFactory.Krypton.Toolkit.ButtonSpecAny
+    Friend WithEvents cmdClearSpecies As ComponentFactory.Krypton.Toolkit.ButtonSpecAny
+    Friend WithEvents cmdAddRegionen As ComponentFactory.Krypton.Toolkit.ButtonSpecAny
+    Friend WithEvents cmdRemoveRegions As ComponentFactory.Krypton.Toolkit.ButtonSpecAny
+    Friend WithEvents cmdClearRegions As ComponentFactory.Krypton.Toolkit.ButtonSpecAny
+    Friend WithEvents cmdAddBioReg As ComponentFactory.Krypton.Toolkit.ButtonSpecAny
+    Friend WithEvents cmdRemoveBioReg As ComponentFactory.Krypton.Toolkit.ButtonSpecAny
+    Friend WithEvents cmdClearBioReg As ComponentFactory.Krypton.Toolkit.ButtonSpecAny
+    Friend WithEvents cmdAddActivity As ComponentFactory.Krypton.Toolkit.ButtonSpecAny
+    Friend WithEvents cmdRemoveActivity As ComponentFactory.Krypton.Toolkit.ButtonSpecAny
+    Friend WithEvents cmdClearActivity As ComponentFactory.Krypton.Toolkit.ButtonSpecAny
+    Friend WithEvents cmdAddMethod As ComponentFactory.Krypton.Toolkit.ButtonSpecAny
+    Friend WithEvents cmdRemoveMethod As ComponentFactory.Krypton.Toolkit.ButtonSpecAny
+    Friend WithEvents cmdClearMethods As ComponentFactory.Krypton.Toolkit.ButtonSpecAny
+    Friend WithEvents cmdAddReason As ComponentFactory.Krypton.Toolkit.ButtonSpecAny
+    Friend WithEvents cmdRemoveReasons As ComponentFactory.Krypton.Toolkit.ButtonSpecAny
+    Friend WithEvents cmdClearReasons As ComponentFactory.Krypton.Toolkit.ButtonSpecAny
+    Friend WithEvents cmdDummyCountLicensed As ComponentFactory.Krypton.Toolkit.ButtonSpecAny
+    Friend WithEvents txtCountLicensedIndividuals As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents txtCountLicensedOtherNumber As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents txtCountLicensedOtherType As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents txtCountLicensedNests As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents txtCountLicensedResting As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents txtCountLicensedBreeding As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents txtCountLicensedEggs As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents txtCountTakenOtherNumber As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents txtCountTakenOtherType As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents txtCountTakenNests As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents txtCountTakenResting As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents txtCountTakenBreeding As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents txtCountTakenEggs As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents txtCountTakenIndividuals As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents cmdDummyCountTaken As ComponentFactory.Krypton.Toolkit.ButtonSpecAny
+    Friend WithEvents txtCountPopulationOtherNumber As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents txtCountPopulationOtherType As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents txtCountPopulationBreedingPairs As NORNERIO.Standard.Controls.Eingabe
+End Class

@@ -1,0 +1,57 @@
+Partial Class frmAssiExportHabidesPlus
+    Inherits ComponentFactory.Krypton.Toolkit.KryptonForm
+
+    Friend WithEvents cmdRemoveBegruendung As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
+    Friend WithEvents cmdClearBegruendung As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
+    Private WithEvents lstBegruendung As ComponentFactory.Krypton.Toolkit.KryptonListBox
+    Friend WithEvents grp_Begruendung_Weiteres As ComponentFactory.Krypton.Toolkit.KryptonHeaderGroup
+    Friend WithEvents txtBegruendung As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents pan_Anforderungen As ComponentFactory.Krypton.Toolkit.KryptonPanel
+    Friend WithEvents tlp_Anforderungen As TableLayoutPanel
+    Friend WithEvents lblAnwendungSelektiv As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents txtGeringeBegrenzteAnzahl As Standard.Controls.Eingabe
+    Friend WithEvents lblGeringeBegrenzteAnzahl As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents txtAnwendungSelektiv As Standard.Controls.Eingabe
+    Friend WithEvents txtUeberwachteBedingungen As Standard.Controls.Eingabe
+    Friend WithEvents tlp_Arten As TableLayoutPanel
+    Friend WithEvents tlp_Lage As TableLayoutPanel
+    Friend WithEvents tlp_Begruendung As TableLayoutPanel
+    Friend WithEvents lblAnforderungen As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents lblUeberwachteBedingungen As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents pan_Taetigkeit As ComponentFactory.Krypton.Toolkit.KryptonPanel
+    Friend WithEvents tlp_Taetigkeit As TableLayoutPanel
+    Friend WithEvents grp_Anforderungen As ComponentFactory.Krypton.Toolkit.KryptonHeaderGroup
+    Friend WithEvents grp_TaetigkeitBegruendung As ComponentFactory.Krypton.Toolkit.KryptonHeaderGroup
+    Friend WithEvents txtTaetigkeitWeitereAngaben As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents grp_WeitereTaetigkeiten As ComponentFactory.Krypton.Toolkit.KryptonHeaderGroup
+    Friend WithEvents cmdAddWeitereTaetigkeiten As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
+    Friend WithEvents cmdRemoveWeitereTaetigkeiten As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
+    Friend WithEvents cmdClearWeitereTaetigkeiten As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
+    Private WithEvents lstWeitereTaetigkeiten As ComponentFactory.Krypton.Toolkit.KryptonListBox
+    Friend WithEvents grp_Taetigkeiten As ComponentFactory.Krypton.Toolkit.KryptonHeaderGroup
+    Friend WithEvents cmdAddTaetigkeiten As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
+    Friend WithEvents cmdRemoveTaetigkeiten As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
+    Friend WithEvents cmdClearTaetigkeiten As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
+    Private WithEvents lstTaetigkeiten As ComponentFactory.Krypton.Toolkit.KryptonListBox
+    Friend WithEvents pan_Methoden As ComponentFactory.Krypton.Toolkit.KryptonPanel
+    Friend WithEvents tlp_Methoden As TableLayoutPanel
+    Friend WithEvents grp_Methoden As ComponentFactory.Krypton.Toolkit.KryptonHeaderGroup
+    Friend WithEvents cmdAddMethode As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
+    Friend WithEvents cmdRemoveMethode As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
+    Friend WithEvents cmdClearMethode As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
+    Private WithEvents lstMethoden As ComponentFactory.Krypton.Toolkit.KryptonListBox
+    Friend WithEvents grp_MethodenWeiteres As ComponentFactory.Krypton.Toolkit.KryptonHeaderGroup
+    Friend WithEvents txtMethodeWeiteres As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents pan_Befoerderungsmittel As ComponentFactory.Krypton.Toolkit.KryptonPanel
+    Friend WithEvents grp_Befoerderungsmittel As ComponentFactory.Krypton.Toolkit.KryptonHeaderGroup
+    Friend WithEvents cmdAddBefoerderungsmittel As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
+    Friend WithEvents cmdRemoveBefoerderungsmittel As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
+    Friend WithEvents cmdClearBefoerderungsmittel As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
+    Private WithEvents lstBefoerderungsmittel As ComponentFactory.Krypton.Toolkit.KryptonListBox
+    Friend WithEvents pan_Anzahl_Max As ComponentFactory.Krypton.Toolkit.KryptonPanel
+    Friend WithEvents tlp_Anzahl_Max As TableLayoutPanel
+    Friend WithEvents grp_Anzahl_Max_Begruendung As ComponentFactory.Krypton.Toolkit.KryptonHeaderGroup
+    Friend WithEvents txtAnzahlMaxBegruendung As ComponentFactory.Krypton.Toolkit.KryptonTextBox
+    Friend WithEvents grp_Anzahl_Max As ComponentFactory.Krypton.Toolkit.KryptonHeaderGroup
+    Friend WithEvents chkAnzahlMaxNoValues As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+End Class

@@ -1,0 +1,4 @@
+Partial Class frmAssiExportShape
+    Inherits ComponentFactory.Krypton.Toolkit.KryptonForm
+
+End Class

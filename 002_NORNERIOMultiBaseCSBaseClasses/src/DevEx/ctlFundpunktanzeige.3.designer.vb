@@ -1,0 +1,69 @@
+Namespace DevEx
+Partial Class ctlFundpunktanzeige
+    Inherits NORNERIO.MultiBaseCS.BaseClasses.DevEx.ctlOptionsseite
+
+    Friend WithEvents lblZeitraumEx1 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents cboSizeZeitraum1 As Standard.Controls.DevEx.EingabeComboListBox
+    Friend WithEvents cboColorZeitraum1 As Standard.Controls.DevEx.EingabeComboListBox
+    Friend WithEvents chkVerlaufZeitraum1 As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents lblZeitraumEx2 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents cboSizeZeitraum2 As Standard.Controls.DevEx.EingabeComboListBox
+    Friend WithEvents cboColorZeitraum2 As Standard.Controls.DevEx.EingabeComboListBox
+    Friend WithEvents chkVerlaufZeitraum2 As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents lblZeitraumEx3 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents cboSizeZeitraum3 As Standard.Controls.DevEx.EingabeComboListBox
+    Friend WithEvents cboColorZeitraum3 As Standard.Controls.DevEx.EingabeComboListBox
+    Friend WithEvents chkVerlaufZeitraum3 As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents lblZeitraumEx4 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents cboSizeZeitraum4 As Standard.Controls.DevEx.EingabeComboListBox
+    Friend WithEvents cboColorZeitraum4 As Standard.Controls.DevEx.EingabeComboListBox
+    Friend WithEvents chkVerlaufZeitraum4 As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents lblZeitraumEx5 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents cboSizeZeitraum0 As Standard.Controls.DevEx.EingabeComboListBox
+    Friend WithEvents cboColorZeitraum0 As Standard.Controls.DevEx.EingabeComboListBox
+    Friend WithEvents chkVerlaufZeitraum0 As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents Root As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents grpKarte As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents grpSymbole As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents grpZeitraeume As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents grpZeitraumsymbole As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents itemHinweisHome As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemKartenbeschriftung As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemColorTKGitter As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemLineSize As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemKopfSize As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemKopfColor As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemKopfVerlauf As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemLbl0 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemSize0 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemColor0 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemVerlauf0 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemLbl256 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemSize256 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemColor256 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemVerlauf256 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemLbl64 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemSize64 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemColor64 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemVerlauf64 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemLbl16 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemSize16 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemColor16 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemVerlauf16 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemLbl4 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemSize4 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemColor4 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemVerlauf4 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemLbl2 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemSize2 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemColor2 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemVerlauf2 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemLbl1 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemSize1 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemColor1 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemVerlauf1 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemZeitraum1 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemZeitraum2 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemZeitraum3 As DevExpress.XtraLayout.LayoutControlItem
+End Class
+End Namespace

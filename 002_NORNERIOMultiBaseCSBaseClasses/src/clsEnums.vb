@@ -1,0 +1,17 @@
+Partial Public Class clsEnums
+  ''' <summary>
+  ''' Order used by Load_First, Load_Last, Load_Next and Load_Prev; change it through
+  ''' SetSortModus.
+  ''' </summary>
+  Public Enum eBatBaseSortModus
+    Ringnummer = 1
+    Beringungsdatum = 2
+    Erfassungsdatum = 3
+  End Enum
+
+  Public Enum eBatBaseFilterModus
+    Beringungen = 1
+    Wiederfunde = 2
+    BeringungenUndWiederfunde = 3
+  End Enum
+End Class

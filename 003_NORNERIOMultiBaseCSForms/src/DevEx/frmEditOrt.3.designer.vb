@@ -1,0 +1,69 @@
+Namespace DevEx
+Partial Class frmEditOrt
+    Inherits DevExpress.XtraBars.Ribbon.RibbonForm
+
+    Friend WithEvents itemNaturraum As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemGewaesser As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemGewaessertyp As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemEinzugsgebiet As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemKastentyp As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemKastennummer As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemOrtsstatus As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemGueltigAb As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemGueltigBis As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemSchutzwuerdigkeit As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemBiberrevierdetail As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemSynchronisation As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents spaceWeitereDaten As DevExpress.XtraLayout.EmptySpaceItem
+    Friend WithEvents layHabitatdaten As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents txtHerkunftsbezeichnung As NORNERIO.Standard.Controls.DevEx.Eingabe
+    Friend WithEvents txtArt As NORNERIO.Standard.Controls.DevEx.Eingabe
+    Friend WithEvents txtBearbeiter As NORNERIO.Standard.Controls.DevEx.FilterTextBox
+    Friend WithEvents txtDatum As DevExpress.XtraEditors.DateEdit
+    Friend WithEvents txtPflanzengesellschaft As NORNERIO.Standard.Controls.DevEx.FilterTextBox
+    Friend WithEvents txtPflanzengesellschaftSonstige As NORNERIO.Standard.Controls.DevEx.EingabeText
+    Friend WithEvents txtWasserhaushalt As NORNERIO.Standard.Controls.DevEx.FilterTextBox
+    Friend WithEvents txtLichtverhaeltnisse As NORNERIO.Standard.Controls.DevEx.FilterTextBox
+    Friend WithEvents txtAusgangsgestein As NORNERIO.Standard.Controls.DevEx.EingabeText
+    Friend WithEvents txtNutzung As NORNERIO.Standard.Controls.DevEx.FilterTextBox
+    Friend WithEvents txtNutzungIntensitaet As NORNERIO.Standard.Controls.DevEx.FilterTextBox
+    Friend WithEvents txtNutzungBemerkung As NORNERIO.Standard.Controls.DevEx.EingabeText
+    Friend WithEvents txtVerteilungDerArt As NORNERIO.Standard.Controls.DevEx.FilterTextBox
+    Friend WithEvents txtExposition As NORNERIO.Standard.Controls.DevEx.FilterTextBox
+    Friend WithEvents txtInklination As NORNERIO.Standard.Controls.DevEx.Eingabe
+    Friend WithEvents txtLagebeschreibung As NORNERIO.Standard.Controls.DevEx.EingabeText
+    Friend WithEvents txtBeeintraechtigung As NORNERIO.Standard.Controls.DevEx.FilterTextBox
+    Friend WithEvents txtGefaehrdungSonstige As NORNERIO.Standard.Controls.DevEx.EingabeText
+    Friend WithEvents RootHabitatdaten As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents itemHerkunftsbezeichnung As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemArt As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemBearbeiter As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemDatum As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemPflanzengesellschaft As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemPflanzengesellschaftSonstige As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemWasserhaushalt As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemLichtverhaeltnisse As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemAusgangsgestein As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemNutzung As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemNutzungIntensitaet As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemNutzungBemerkung As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemVerteilungDerArt As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemExposition As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemInklination As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemLagebeschreibung As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemBeeintraechtigung As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemGefaehrdungSonstige As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents spaceHabitatdaten As DevExpress.XtraLayout.EmptySpaceItem
+    Friend WithEvents layFFHMonitoring As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents txtIDArtFFHBFN As NORNERIO.Standard.Controls.DevEx.FilterTextBox
+    Friend WithEvents txtIDLRTFFHBFN As NORNERIO.Standard.Controls.DevEx.FilterTextBox
+    Friend WithEvents txtIDOrtFFHBFN As NORNERIO.Standard.Controls.DevEx.Eingabe
+    Friend WithEvents txtIDOrtFFHLand As NORNERIO.Standard.Controls.DevEx.EingabeText
+    Friend WithEvents txtMonitoringProjekt As NORNERIO.Standard.Controls.DevEx.EingabeText
+    Friend WithEvents txtFlaechengroesse As NORNERIO.Standard.Controls.DevEx.Eingabe
+    Friend WithEvents txtFlaechengroesseUF As NORNERIO.Standard.Controls.DevEx.Eingabe
+    Friend WithEvents txtLagebeschreibungFFH As NORNERIO.Standard.Controls.DevEx.EingabeText
+    Friend WithEvents txtLageFFHGebiet As NORNERIO.Standard.Controls.DevEx.FilterTextBox
+    Friend WithEvents txtBundesmonitoring As NORNERIO.Standard.Controls.DevEx.FilterTextBox
+End Class
+End Namespace

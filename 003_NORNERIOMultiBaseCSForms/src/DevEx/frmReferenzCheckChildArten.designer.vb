@@ -1,0 +1,170 @@
+Imports NORNERIO.Standard
+
+Namespace DevEx
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmReferenzCheckChildArten
+    Inherits Standard.Controls.DevEx.frmBase
+
+    'Das Formular überschreibt den Löschvorgang, um die Komponentenliste zu bereinigen.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Wird vom Windows Form-Designer benötigt.
+    Private components As System.ComponentModel.IContainer
+
+    'Hinweis: Die folgende Prozedur ist für den Windows Form-Designer erforderlich.
+    'Das Bearbeiten ist mit dem Windows Form-Designer möglich.  
+    'Das Bearbeiten mit dem Code-Editor ist nicht möglich.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.LayoutMain = New DevExpress.XtraLayout.LayoutControl()
+        Me.GridGroupingEx = New Standard.Controls.DevEx.GridEx()
+        Me.Root = New DevExpress.XtraLayout.LayoutControlGroup()
+        Me.itemGrid = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.FormFooter = New Standard.Controls.DevEx.FormFooter()
+        CType(Me.LayoutMain, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.LayoutMain.SuspendLayout()
+        CType(Me.GridGroupingEx, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.Root, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.itemGrid, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'LayoutMain
+        '
+        Me.LayoutMain.Controls.Add(Me.GridGroupingEx)
+        Me.LayoutMain.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.LayoutMain.Location = New System.Drawing.Point(0, 0)
+        Me.LayoutMain.Name = "LayoutMain"
+        Me.LayoutMain.Root = Me.Root
+        Me.LayoutMain.Size = New System.Drawing.Size(800, 412)
+        Me.LayoutMain.TabIndex = 0
+        Me.LayoutMain.Text = "LayoutMain"
+        '
+        'GridGroupingEx
+        '
+        Me.GridGroupingEx.AccessibleDescription = "Gefundene untergeordnete Taxa; die Spalte Übernehmen bestimmt, welche in die Refe" &
+    "renz übernommen werden."
+        Me.GridGroupingEx.AccessibleName = "Gefundene Taxa"
+        Me.GridGroupingEx.AccessibleRole = System.Windows.Forms.AccessibleRole.Table
+        Me.GridGroupingEx.AllowDropDBFFiles = False
+        Me.GridGroupingEx.AllowUserEditColumnPositions = True
+        Me.GridGroupingEx.AllowUserResizeColumns = True
+        Me.GridGroupingEx.AllowUserResizeRows = False
+        Me.GridGroupingEx.AppTitle = ""
+        Me.GridGroupingEx.ColumnMinWidth = 100
+        Me.GridGroupingEx.FilterBarModus = Standard.Controls.DevEx.GridEx.eFilterBarModus.FullFiltering_AppearsAtBottom
+        Me.GridGroupingEx.InternContextmenuOnHeaders_Enabled = False
+        Me.GridGroupingEx.InternContextmenuOnHeaders_ShowColumnSchema = False
+        Me.GridGroupingEx.InternContextmenuOnHeaders_ShowColumnSelector = False
+        Me.GridGroupingEx.InternContextmenuOnHeaders_ShowEnableFilterBar = False
+        Me.GridGroupingEx.InternContextmenuOnHeaders_ShowRemoveColumn = False
+        Me.GridGroupingEx.InternContextmenuOnHeaders_ShowRenameColumn = False
+        Me.GridGroupingEx.IsCanEditCell = False
+        Me.GridGroupingEx.IsReadOnly = False
+        Me.GridGroupingEx.IsSetColumnsCaptions = True
+        Me.GridGroupingEx.IsSetColumnsPosition = True
+        Me.GridGroupingEx.IsSetColumnsWidth = True
+        Me.GridGroupingEx.IsSetVisibleColumns = True
+        Me.GridGroupingEx.IsShowFilterBar = True
+        Me.GridGroupingEx.IsToolTipVisible = True
+        Me.GridGroupingEx.IsUseAutoColumnWidths = False
+        Me.GridGroupingEx.IsUseGridLines = False
+        Me.GridGroupingEx.IsUseInternColumnRemove = False
+        Me.GridGroupingEx.IsUseInternColumnSelection = False
+        Me.GridGroupingEx.Location = New System.Drawing.Point(12, 32)
+        Me.GridGroupingEx.MaxRowsFilterBar = 50000
+        Me.GridGroupingEx.MultiSelect = True
+        Me.GridGroupingEx.Name = "GridGroupingEx"
+        Me.GridGroupingEx.RegistryName = ""
+        Me.GridGroupingEx.RegistryType = ""
+        Me.GridGroupingEx.Size = New System.Drawing.Size(776, 368)
+        Me.GridGroupingEx.TabIndex = 0
+        '
+        'Root
+        '
+        Me.Root.EnableIndentsWithoutBorders = DevExpress.Utils.DefaultBoolean.[True]
+        Me.Root.GroupStyle = DevExpress.Utils.GroupStyle.Title
+        Me.Root.HeaderButtonsLocation = DevExpress.Utils.GroupElementLocation.AfterText
+        Me.Root.Items.AddRange(New DevExpress.XtraLayout.BaseLayoutItem() {Me.itemGrid})
+        Me.Root.Name = "Root"
+        Me.Root.Size = New System.Drawing.Size(800, 412)
+        Me.Root.Text = "Gefundene untergeordnete Taxa"
+        Me.Root.TextVisible = True
+        '
+        'itemGrid
+        '
+        Me.itemGrid.Control = Me.GridGroupingEx
+        Me.itemGrid.Location = New System.Drawing.Point(0, 0)
+        Me.itemGrid.Name = "itemGrid"
+        Me.itemGrid.Padding = New DevExpress.XtraLayout.Utils.Padding(0, 0, 0, 0)
+        Me.itemGrid.Size = New System.Drawing.Size(780, 392)
+        Me.itemGrid.TextVisible = False
+        '
+        'FormFooter
+        '
+        Me.FormFooter.AccessibleDescription = "Schaltflächen zum Übernehmen der markierten Taxa in die Referenz oder zum Abbrec" &
+    "hen."
+        Me.FormFooter.AccessibleName = "Fußleiste"
+        Me.FormFooter.ApplyButtonEnabled = True
+        Me.FormFooter.ApplyButtonText = "&Schließen"
+        Me.FormFooter.ApplyButtonVisible = False
+        Me.FormFooter.CancelButtonEnabled = True
+        Me.FormFooter.CancelButtonText = "&Abbrechen"
+        Me.FormFooter.CancelButtonVisible = True
+        Me.FormFooter.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.FormFooter.HelpButtonEnabled = True
+        Me.FormFooter.HelpButtonText = "&Hilfe"
+        Me.FormFooter.HelpButtonVisible = False
+        Me.FormFooter.LabelText = ""
+        Me.FormFooter.LabelVisible = False
+        Me.FormFooter.Location = New System.Drawing.Point(0, 412)
+        Me.FormFooter.Name = "FormFooter"
+        Me.FormFooter.OKButtonEnabled = True
+        Me.FormFooter.OKButtonText = "&Änderungen übernehmen"
+        Me.FormFooter.OKButtonVisible = True
+        Me.FormFooter.ProgressMaximum = 100
+        Me.FormFooter.ProgressMinimum = 0
+        Me.FormFooter.ProgressStep = 10
+        Me.FormFooter.ProgressValue = 0
+        Me.FormFooter.ProgressVisible = False
+        Me.FormFooter.Size = New System.Drawing.Size(800, 38)
+        Me.FormFooter.TabIndex = 1
+        '
+        'frmReferenzCheckChildArten
+        '
+        Me.AutoAcceptButton = False
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(800, 450)
+        Me.Controls.Add(Me.LayoutMain)
+        Me.Controls.Add(Me.FormFooter)
+        Me.IconOptions.ShowIcon = False
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "frmReferenzCheckChildArten"
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "Untergeordnete Taxa übernehmen"
+        CType(Me.LayoutMain, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.LayoutMain.ResumeLayout(False)
+        CType(Me.GridGroupingEx, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.Root, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.itemGrid, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents LayoutMain As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents GridGroupingEx As Standard.Controls.DevEx.GridEx
+    Friend WithEvents Root As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents itemGrid As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents FormFooter As Standard.Controls.DevEx.FormFooter
+End Class
+End Namespace

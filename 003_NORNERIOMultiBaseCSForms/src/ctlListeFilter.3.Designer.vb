@@ -1,0 +1,4 @@
+Partial Class ctlListeFilter
+    Inherits System.Windows.Forms.UserControl
+
+End Class

@@ -1,0 +1,146 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class ctlReferenzEditArtChangeLog
+    Inherits System.Windows.Forms.UserControl
+
+    'UserControl overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(ctlReferenzEditArtChangeLog))
+        Me.PanelMain = New ComponentFactory.Krypton.Toolkit.KryptonPanel()
+        Me.GridGroupingEx = New NORNERIO.Standard.Controls.GridGroupingEx()
+        Me.Header = New ComponentFactory.Krypton.Toolkit.KryptonHeader()
+        Me.ImageListListe = New System.Windows.Forms.ImageList(Me.components)
+        CType(Me.PanelMain, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.PanelMain.SuspendLayout()
+        CType(Me.GridGroupingEx, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'PanelMain
+        '
+        Me.PanelMain.Controls.Add(Me.GridGroupingEx)
+        Me.PanelMain.Controls.Add(Me.Header)
+        Me.PanelMain.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.PanelMain.Location = New System.Drawing.Point(0, 0)
+        Me.PanelMain.Name = "PanelMain"
+        Me.PanelMain.PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.PanelClient
+        Me.PanelMain.Size = New System.Drawing.Size(622, 390)
+        Me.PanelMain.TabIndex = 0
+        '
+        'GridGroupingEx
+        '
+        Me.GridGroupingEx.AllColumns = CType(resources.GetObject("GridGroupingEx.AllColumns"), System.Collections.Generic.List(Of String))
+        Me.GridGroupingEx.AllowDropDBFFiles = False
+        Me.GridGroupingEx.AllowUserEditColumnPositions = True
+        Me.GridGroupingEx.AllowUserResizeColumns = True
+        Me.GridGroupingEx.AllowUserResizeRows = False
+        Me.GridGroupingEx.AlphaBlendSelectionColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(120, Byte), Integer), CType(CType(215, Byte), Integer))
+        Me.GridGroupingEx.AlternatingRowColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(225, Byte), Integer))
+        Me.GridGroupingEx.AppTitle = ""
+        Me.GridGroupingEx.BackColor = System.Drawing.SystemColors.Window
+        Me.GridGroupingEx.ColumnCaptions = CType(resources.GetObject("GridGroupingEx.ColumnCaptions"), System.Collections.Generic.Dictionary(Of String, String))
+        Me.GridGroupingEx.ColumnMinWidth = 100
+        Me.GridGroupingEx.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.GridGroupingEx.ExcludeColumns = CType(resources.GetObject("GridGroupingEx.ExcludeColumns"), System.Collections.Generic.List(Of String))
+        Me.GridGroupingEx.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.RIBBON_FULL
+        Me.GridGroupingEx.InternContextmenuOnHeaders_Enabled = False
+        Me.GridGroupingEx.InternContextmenuOnHeaders_ShowColumnSchema = False
+        Me.GridGroupingEx.InternContextmenuOnHeaders_ShowColumnSelector = False
+        Me.GridGroupingEx.InternContextmenuOnHeaders_ShowEnableFilterBar = False
+        Me.GridGroupingEx.InternContextmenuOnHeaders_ShowRemoveColumn = False
+        Me.GridGroupingEx.InternContextmenuOnHeaders_ShowRenameColumn = False
+        Me.GridGroupingEx.IsCanEditCell = False
+        Me.GridGroupingEx.IsReadOnly = False
+        Me.GridGroupingEx.IsSetColumnsCaptions = True
+        Me.GridGroupingEx.IsSetColumnsPosition = True
+        Me.GridGroupingEx.IsSetColumnsWidth = True
+        Me.GridGroupingEx.IsSetVisibleColumns = True
+        Me.GridGroupingEx.IsShowFilterBar = False
+        Me.GridGroupingEx.IsToolTipVisible = True
+        Me.GridGroupingEx.IsUseAlternatingRowColor = True
+        Me.GridGroupingEx.IsUseAutoColumnWidths = False
+        Me.GridGroupingEx.IsUseGridLines = False
+        Me.GridGroupingEx.IsUseInternColumnRemove = False
+        Me.GridGroupingEx.IsUseInternColumnSelection = False
+        Me.GridGroupingEx.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.Standard_8_25
+        Me.GridGroupingEx.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.Medium
+        Me.GridGroupingEx.Location = New System.Drawing.Point(0, 22)
+        Me.GridGroupingEx.MaxRowsFilterBar = 50000
+        Me.GridGroupingEx.MultiSelect = True
+        Me.GridGroupingEx.Name = "GridGroupingEx"
+        Me.GridGroupingEx.RegistryName = ""
+        Me.GridGroupingEx.RegistryType = ""
+        Me.GridGroupingEx.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(221, Byte), Integer), CType(CType(252, Byte), Integer))
+        Me.GridGroupingEx.ShowCurrentCellBorderBehavior = Syncfusion.Windows.Forms.Grid.GridShowCurrentCellBorder.HideNoFocus
+        Me.GridGroupingEx.Size = New System.Drawing.Size(622, 368)
+        Me.GridGroupingEx.StandardColumns = CType(resources.GetObject("GridGroupingEx.StandardColumns"), System.Collections.Generic.List(Of String))
+        Me.GridGroupingEx.TabIndex = 2
+        Me.GridGroupingEx.Text = "GridGroupingEx1"
+        Me.GridGroupingEx.TopRowIndex = 2
+        Me.GridGroupingEx.UseRightToLeftCompatibleTextBox = True
+        Me.GridGroupingEx.VersionInfo = "1.0.5.973"
+        '
+        'Header
+        '
+        Me.Header.AllowButtonSpecToolTips = True
+        Me.Header.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Header.HeaderStyle = ComponentFactory.Krypton.Toolkit.HeaderStyle.Secondary
+        Me.Header.Location = New System.Drawing.Point(0, 0)
+        Me.Header.Name = "Header"
+        Me.Header.Size = New System.Drawing.Size(622, 22)
+        Me.Header.TabIndex = 1
+        Me.Header.Values.Description = ""
+        Me.Header.Values.Heading = "Änderungsprotokoll zur Art"
+        Me.Header.Values.Image = Nothing
+        '
+        'ImageListListe
+        '
+        Me.ImageListListe.ImageStream = CType(resources.GetObject("ImageListListe.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        Me.ImageListListe.TransparentColor = System.Drawing.Color.Transparent
+        Me.ImageListListe.Images.SetKeyName(0, "Note_Add_Breit.ico")
+        Me.ImageListListe.Images.SetKeyName(1, "Add_Item_Breit.ico")
+        Me.ImageListListe.Images.SetKeyName(2, "Replace_Item_Breit.ico")
+        Me.ImageListListe.Images.SetKeyName(3, "Delete_Item_Breit.ico")
+        Me.ImageListListe.Images.SetKeyName(4, "Refresh_blue.ico")
+        Me.ImageListListe.Images.SetKeyName(5, "Add_Blue_2019.ico")
+        Me.ImageListListe.Images.SetKeyName(6, "Add_Blue_2019_scharf.ico")
+        '
+        'ctlReferenzEditArtChangeLog
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.Controls.Add(Me.PanelMain)
+        Me.Name = "ctlReferenzEditArtChangeLog"
+        Me.Size = New System.Drawing.Size(622, 390)
+        CType(Me.PanelMain, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.PanelMain.ResumeLayout(False)
+        Me.PanelMain.PerformLayout()
+        CType(Me.GridGroupingEx, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+
+    End Sub
+
+    Friend WithEvents PanelMain As ComponentFactory.Krypton.Toolkit.KryptonPanel
+    Friend WithEvents Header As ComponentFactory.Krypton.Toolkit.KryptonHeader
+    Friend WithEvents GridGroupingEx As NORNERIO.Standard.Controls.GridGroupingEx
+    Friend WithEvents ImageListListe As System.Windows.Forms.ImageList
+
+
+End Class

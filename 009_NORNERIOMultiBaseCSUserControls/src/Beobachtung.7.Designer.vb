@@ -1,0 +1,49 @@
+Partial Class Beobachtung
+    Inherits System.Windows.Forms.UserControl
+
+    Friend WithEvents txtGenauigkeitAnzahl As NORNERIO.Standard.Controls.FilterTextBox
+    Friend WithEvents GridViewArt As System.Windows.Forms.DataGridView
+    Friend WithEvents txtVerwendung As NORNERIO.Standard.Controls.FilterTextBox
+    Friend WithEvents txtHerausgabe As NORNERIO.Standard.Controls.FilterTextBox
+    Friend WithEvents txtDatum As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents cmdLock As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
+    Friend WithEvents txtArtExtended As NORNERIO.Standard.Controls.FilterTextBox
+    Friend WithEvents txtMonat As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents txtLAEA As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents txtMTB As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents txtY As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents txtX As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents txtDetails As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents txtAnzahlWeiblich As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents txtAnzahlMaennlich As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents GMapViewer As NORNERIO.MultiBaseCS.BaseClasses.GMapViewer
+    Friend WithEvents cmdGotoCopy As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
+    Friend WithEvents cmdGotoOriginal As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
+    Friend WithEvents ToolTip As System.Windows.Forms.ToolTip
+    Friend WithEvents cmdGotoGroup As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
+    Friend WithEvents cmdGotoAddIn As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
+    Friend WithEvents cmdInfoArt As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
+    Friend WithEvents txtWeitereBeobachter As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents txtNachweissicherheit As NORNERIO.Standard.Controls.FilterTextBox
+    Friend WithEvents txtEinheit As NORNERIO.Standard.Controls.FilterTextBox
+    Friend WithEvents Anzahl As Anzahl
+    Friend WithEvents txtDatumsgenauigkeit As NORNERIO.Standard.Controls.FilterTextBox
+    Friend WithEvents txtShapeInfo As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents cmdLiteraturBeobachtung As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
+    Friend WithEvents txtLiteratur As NORNERIO.Standard.Controls.Eingabe
+    Private WithEvents HeaderArtInfos As ComponentFactory.Krypton.Toolkit.KryptonHeaderGroup
+    Private WithEvents HeaderAllgemein As ComponentFactory.Krypton.Toolkit.KryptonHeaderGroup
+    Private WithEvents HeaderOrt As ComponentFactory.Krypton.Toolkit.KryptonHeaderGroup
+    Private WithEvents HeaderArtData As ComponentFactory.Krypton.Toolkit.KryptonHeaderGroup
+    Private WithEvents HeaderBemerkungen As ComponentFactory.Krypton.Toolkit.KryptonHeaderGroup
+    Private WithEvents HeaderFundpunktvorschau As ComponentFactory.Krypton.Toolkit.KryptonHeaderGroup
+    Private WithEvents lblHerkunft As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Private WithEvents lblQuelle As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Private WithEvents lblBeobachter As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Private WithEvents lblDatum As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Private WithEvents lblSyncronisation As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Private WithEvents lblMonat As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Private WithEvents lblBestimmer As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Private WithEvents lblSammlung As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Private WithEvents lblArt As ComponentFactory.Krypton.Toolkit.KryptonLabel
+End Class

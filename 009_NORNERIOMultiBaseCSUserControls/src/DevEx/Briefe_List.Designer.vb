@@ -1,0 +1,104 @@
+Namespace DevEx
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class Briefe_List
+    Inherits NORNERIO.Standard.Controls.DevEx.ctlBase
+
+    'Control overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    Private components As System.ComponentModel.IContainer
+
+    'Diese Prozedur ist für den Designer erforderlich.
+    'Das Bearbeiten ist mit dem Windows Form-Designer möglich.
+    'Das Bearbeiten mit dem Code-Editor ist nicht möglich.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        components = New System.ComponentModel.Container()
+        GridGroupingControl = New NORNERIO.Standard.Controls.DevEx.GridEx()
+        SimpleFilterBar = New NORNERIO.Standard.Controls.DevEx.SimpleFilterBar()
+        CType(GridGroupingControl, System.ComponentModel.ISupportInitialize).BeginInit()
+        SuspendLayout()
+        ' 
+        ' GridGroupingControl
+        ' 
+        GridGroupingControl.AccessibleDescription = "Liste der Briefe zur ausgewählten Beobachtung"
+        GridGroupingControl.AccessibleName = "Briefe"
+        GridGroupingControl.AllowUserEditColumnPositions = True
+        GridGroupingControl.AllowUserResizeColumns = True
+        GridGroupingControl.AllowUserResizeRows = False
+        GridGroupingControl.AppTitle = ""
+        GridGroupingControl.ColumnMinWidth = 100
+        GridGroupingControl.Dock = DockStyle.Fill
+        GridGroupingControl.FilterBarModus = NORNERIO.Standard.Controls.DevEx.GridEx.eFilterBarModus.ueNurAnzeigen
+        GridGroupingControl.InternContextmenuOnHeaders_Enabled = False
+        GridGroupingControl.InternContextmenuOnHeaders_ShowColumnSchema = False
+        GridGroupingControl.InternContextmenuOnHeaders_ShowColumnSelector = False
+        GridGroupingControl.InternContextmenuOnHeaders_ShowEnableFilterBar = False
+        GridGroupingControl.InternContextmenuOnHeaders_ShowRemoveColumn = False
+        GridGroupingControl.IsCanEditCell = False
+        GridGroupingControl.IsReadOnly = False
+        GridGroupingControl.IsSetColumnsPosition = True
+        GridGroupingControl.IsSetColumnsWidth = True
+        GridGroupingControl.IsSetVisibleColumns = True
+        GridGroupingControl.IsShowFilterBar = False
+        GridGroupingControl.IsToolTipVisible = True
+        GridGroupingControl.IsUseAlternatingRowColor = True
+        GridGroupingControl.IsUseAutoColumnWidths = False
+        GridGroupingControl.IsUseGridLines = False
+        GridGroupingControl.IsUseInternColumnRemove = False
+        GridGroupingControl.IsUseInternColumnSelection = False
+        GridGroupingControl.Location = New Point(0, 0)
+        GridGroupingControl.MaxRowsFilterBar = 50000
+        GridGroupingControl.MultiSelect = True
+        GridGroupingControl.Name = "GridGroupingControl"
+        GridGroupingControl.RegistryName = ""
+        GridGroupingControl.RegistryType = ""
+        GridGroupingControl.Size = New Size(711, 340)
+        GridGroupingControl.TabIndex = 0
+        ' 
+        ' SimpleFilterBar
+        ' 
+        SimpleFilterBar.AccessibleDescription = "Sucht in der Briefliste"
+        SimpleFilterBar.AccessibleName = "In Liste suchen"
+        SimpleFilterBar.AllowChangeWildCardModus = False
+        SimpleFilterBar.AllowKlammern = True
+        SimpleFilterBar.AutoSizeMode = AutoSizeMode.GrowAndShrink
+        SimpleFilterBar.AutoStartSearch = True
+        SimpleFilterBar.DBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.Unknown
+        SimpleFilterBar.Dock = DockStyle.Bottom
+        SimpleFilterBar.FilterText = ""
+        SimpleFilterBar.HeaderDescription = ""
+        SimpleFilterBar.HeaderIcon = Nothing
+        SimpleFilterBar.HeaderTitle = "In Liste suchen"
+        SimpleFilterBar.Location = New Point(0, 340)
+        SimpleFilterBar.Name = "SimpleFilterBar"
+        SimpleFilterBar.ReturnBindingSource = True
+        SimpleFilterBar.ShowFieldSelector = True
+        SimpleFilterBar.Size = New Size(711, 110)
+        SimpleFilterBar.TabIndex = 1
+        SimpleFilterBar.WildCardModus = NORNERIO.Standard.Controls.DevEx.SimpleFilterBar.eWildCardModus.ungesetzt
+        ' 
+        ' Briefe_List
+        ' 
+        AutoScaleDimensions = New SizeF(6F, 13F)
+        AutoScaleMode = AutoScaleMode.Inherit
+        Controls.Add(GridGroupingControl)
+        Controls.Add(SimpleFilterBar)
+        Name = "Briefe_List"
+        Size = New Size(711, 450)
+        CType(GridGroupingControl, System.ComponentModel.ISupportInitialize).EndInit()
+        ResumeLayout(False)
+    End Sub
+    Friend WithEvents GridGroupingControl As NORNERIO.Standard.Controls.DevEx.GridEx
+    Friend WithEvents SimpleFilterBar As NORNERIO.Standard.Controls.DevEx.SimpleFilterBar
+End Class
+End Namespace

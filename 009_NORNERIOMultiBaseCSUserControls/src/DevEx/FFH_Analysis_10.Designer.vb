@@ -1,0 +1,178 @@
+Namespace DevEx
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class FFH_Analysis_10
+    Inherits NORNERIO.Standard.Controls.DevEx.ctlBase
+
+    'Das Formular überschreibt den Löschvorgang, um die Komponentenliste zu bereinigen.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Wird vom Windows Form-Designer benötigt.
+    Private components As System.ComponentModel.IContainer
+
+    'Hinweis: Die folgende Prozedur ist für den Windows Form-Designer erforderlich.
+    'Das Bearbeiten ist mit dem Windows Form-Designer möglich.  
+    'Das Bearbeiten mit dem Code-Editor ist nicht möglich.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        LayoutMain = New DevExpress.XtraLayout.LayoutControl()
+        txtArt = New Standard.Controls.DevEx.FilterTextBox()
+        cboJahr = New Standard.Controls.DevEx.Eingabe()
+        cboBundesland = New Standard.Controls.DevEx.Eingabe()
+        Root = New DevExpress.XtraLayout.LayoutControlGroup()
+        itemArt = New DevExpress.XtraLayout.LayoutControlItem()
+        itemJahr = New DevExpress.XtraLayout.LayoutControlItem()
+        itemBundesland = New DevExpress.XtraLayout.LayoutControlItem()
+        spaceRest = New DevExpress.XtraLayout.EmptySpaceItem()
+        CType(LayoutMain, ComponentModel.ISupportInitialize).BeginInit()
+        LayoutMain.SuspendLayout()
+        CType(txtArt, ComponentModel.ISupportInitialize).BeginInit()
+        CType(cboJahr, ComponentModel.ISupportInitialize).BeginInit()
+        CType(cboBundesland, ComponentModel.ISupportInitialize).BeginInit()
+        CType(Root, ComponentModel.ISupportInitialize).BeginInit()
+        CType(itemArt, ComponentModel.ISupportInitialize).BeginInit()
+        CType(itemJahr, ComponentModel.ISupportInitialize).BeginInit()
+        CType(itemBundesland, ComponentModel.ISupportInitialize).BeginInit()
+        CType(spaceRest, ComponentModel.ISupportInitialize).BeginInit()
+        SuspendLayout()
+        ' 
+        ' LayoutMain
+        ' 
+        LayoutMain.Controls.Add(txtArt)
+        LayoutMain.Controls.Add(cboJahr)
+        LayoutMain.Controls.Add(cboBundesland)
+        LayoutMain.Dock = DockStyle.Fill
+        LayoutMain.Location = New Point(0, 0)
+        LayoutMain.Name = "LayoutMain"
+        LayoutMain.Root = Root
+        LayoutMain.Size = New Size(254, 465)
+        LayoutMain.TabIndex = 0
+        LayoutMain.Text = "LayoutMain"
+        ' 
+        ' txtArt
+        ' 
+        txtArt.AccessibleDescription = "Art, für die ausgewertet wird."
+        txtArt.AccessibleName = "Art"
+        txtArt.Name = "txtArt"
+        txtArt.TabIndex = 0
+        txtArt.Type = Standard.Controls.DevEx.FilterTextBox.eType.MultiColumn
+        ' 
+        ' cboJahr
+        ' 
+        cboJahr.AccessibleDescription = "Berichtszeitraum, für den ausgewertet wird."
+        cboJahr.AccessibleName = "Zeitraum"
+        cboJahr.AccessibleRole = AccessibleRole.ComboBox
+        cboJahr.IsButtonVisible = False
+        cboJahr.IsReadOnly = False
+        cboJahr.Name = "cboJahr"
+        cboJahr.TabIndex = 1
+        cboJahr.Type = Standard.Controls.DevEx.Eingabe.eType.Liste
+        cboJahr.Value = ""
+        ' 
+        ' cboBundesland
+        ' 
+        cboBundesland.AccessibleDescription = "Bundesland, für das ausgewertet wird."
+        cboBundesland.AccessibleName = "Bundesland"
+        cboBundesland.AccessibleRole = AccessibleRole.ComboBox
+        cboBundesland.IsButtonVisible = False
+        cboBundesland.IsReadOnly = False
+        cboBundesland.Name = "cboBundesland"
+        cboBundesland.TabIndex = 2
+        cboBundesland.Type = Standard.Controls.DevEx.Eingabe.eType.Liste
+        cboBundesland.Value = ""
+        ' 
+        ' Root
+        ' 
+        Root.EnableIndentsWithoutBorders = DevExpress.Utils.DefaultBoolean.True
+        Root.GroupStyle = DevExpress.Utils.GroupStyle.Title
+        Root.HeaderButtonsLocation = DevExpress.Utils.GroupElementLocation.AfterText
+        Root.Items.AddRange(New DevExpress.XtraLayout.BaseLayoutItem() {itemArt, itemJahr, itemBundesland, spaceRest})
+        Root.LayoutMode = DevExpress.XtraLayout.Utils.LayoutMode.Table
+        Root.Name = "Root"
+        Root.OptionsTableLayoutGroup.ShrinkEmptyAutoSizeDefinition = DevExpress.Utils.DefaultBoolean.True
+        Root.OptionsTableLayoutGroup.ColumnDefinitions.AddRange(New DevExpress.XtraLayout.ColumnDefinition() {New DevExpress.XtraLayout.ColumnDefinition() With {.SizeType = SizeType.Percent, .Width = 100.0}})
+        Root.OptionsTableLayoutGroup.RowDefinitions.AddRange(New DevExpress.XtraLayout.RowDefinition() {New DevExpress.XtraLayout.RowDefinition() With {.SizeType = SizeType.AutoSize}, New DevExpress.XtraLayout.RowDefinition() With {.SizeType = SizeType.AutoSize}, New DevExpress.XtraLayout.RowDefinition() With {.SizeType = SizeType.AutoSize}, New DevExpress.XtraLayout.RowDefinition() With {.SizeType = SizeType.Percent, .Height = 100.0}})
+        Root.OptionsItemText.TextAlignMode = DevExpress.XtraLayout.TextAlignModeGroup.AlignLocal
+        Root.Padding = New DevExpress.XtraLayout.Utils.Padding(10, 10, 6, 8)
+        Root.Size = New Size(254, 465)
+        Root.Text = "Optionen"
+        Root.TextVisible = True
+        ' 
+        ' itemArt
+        ' 
+        itemArt.Control = txtArt
+        itemArt.Location = New Point(0, 0)
+        itemArt.Name = "itemArt"
+        itemArt.OptionsTableLayoutItem.ColumnIndex = 0
+        itemArt.OptionsTableLayoutItem.RowIndex = 0
+        itemArt.Size = New Size(254, 24)
+        itemArt.Text = "Art"
+        ' 
+        ' itemJahr
+        ' 
+        itemJahr.Control = cboJahr
+        itemJahr.Location = New Point(0, 0)
+        itemJahr.Name = "itemJahr"
+        itemJahr.OptionsTableLayoutItem.ColumnIndex = 0
+        itemJahr.OptionsTableLayoutItem.RowIndex = 1
+        itemJahr.Size = New Size(254, 24)
+        itemJahr.Text = "Zeitraum"
+        ' 
+        ' itemBundesland
+        ' 
+        itemBundesland.Control = cboBundesland
+        itemBundesland.Location = New Point(0, 0)
+        itemBundesland.Name = "itemBundesland"
+        itemBundesland.OptionsTableLayoutItem.ColumnIndex = 0
+        itemBundesland.OptionsTableLayoutItem.RowIndex = 2
+        itemBundesland.Size = New Size(254, 24)
+        itemBundesland.Text = "Bundesland"
+        ' 
+        ' spaceRest
+        ' 
+        spaceRest.AllowHotTrack = False
+        spaceRest.Location = New Point(0, 0)
+        spaceRest.Name = "spaceRest"
+        spaceRest.OptionsTableLayoutItem.ColumnIndex = 0
+        spaceRest.OptionsTableLayoutItem.ColumnSpan = 1
+        spaceRest.OptionsTableLayoutItem.RowIndex = 3
+        spaceRest.Size = New Size(254, 24)
+        ' 
+        ' FFH_Analysis_10
+        ' 
+        AutoScaleMode = AutoScaleMode.Inherit
+        Controls.Add(LayoutMain)
+        Name = "FFH_Analysis_10"
+        Size = New Size(254, 465)
+        CType(LayoutMain, ComponentModel.ISupportInitialize).EndInit()
+        LayoutMain.ResumeLayout(False)
+        CType(txtArt, ComponentModel.ISupportInitialize).EndInit()
+        CType(cboJahr, ComponentModel.ISupportInitialize).EndInit()
+        CType(cboBundesland, ComponentModel.ISupportInitialize).EndInit()
+        CType(Root, ComponentModel.ISupportInitialize).EndInit()
+        CType(itemArt, ComponentModel.ISupportInitialize).EndInit()
+        CType(itemJahr, ComponentModel.ISupportInitialize).EndInit()
+        CType(itemBundesland, ComponentModel.ISupportInitialize).EndInit()
+        CType(spaceRest, ComponentModel.ISupportInitialize).EndInit()
+        ResumeLayout(False)
+    End Sub
+
+    Friend WithEvents LayoutMain As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents txtArt As Standard.Controls.DevEx.FilterTextBox
+    Friend WithEvents cboJahr As Standard.Controls.DevEx.Eingabe
+    Friend WithEvents cboBundesland As Standard.Controls.DevEx.Eingabe
+    Friend WithEvents Root As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents itemArt As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemJahr As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemBundesland As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents spaceRest As DevExpress.XtraLayout.EmptySpaceItem
+End Class
+End Namespace

@@ -1,0 +1,280 @@
+Namespace DevEx
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
+Partial Class FFH_Selector
+    Inherits NORNERIO.Standard.Controls.DevEx.ctlBase
+
+    'Das Formular überschreibt den Löschvorgang, um die Komponentenliste zu bereinigen.
+    <System.Diagnostics.DebuggerNonUserCode()>
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Wird vom Windows Form-Designer benötigt.
+    Private components As System.ComponentModel.IContainer
+
+    'Hinweis: Die folgende Prozedur ist für den Windows Form-Designer erforderlich.
+    'Das Bearbeiten ist mit dem Windows Form-Designer möglich.  
+    'Das Bearbeiten mit dem Code-Editor ist nicht möglich.
+    <System.Diagnostics.DebuggerStepThrough()>
+    Private Sub InitializeComponent()
+        Me.LayoutMain = New DevExpress.XtraLayout.LayoutControl()
+        Me.txtArt = New NORNERIO.Standard.Controls.DevEx.FilterTextBox()
+        Me.txtJahr = New NORNERIO.Standard.Controls.DevEx.FilterTextBox()
+        Me.txtUG = New NORNERIO.Standard.Controls.DevEx.FilterTextBox()
+        Me.txtTG = New NORNERIO.Standard.Controls.DevEx.FilterTextBox()
+        Me.txtBearbeiter = New NORNERIO.Standard.Controls.DevEx.FilterTextBox()
+        Me.ListBox = New DevExpress.XtraEditors.ListBoxControl()
+        Me.Root = New DevExpress.XtraLayout.LayoutControlGroup()
+        Me.grpAuswahl = New DevExpress.XtraLayout.LayoutControlGroup()
+        Me.itemArt = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.itemJahr = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.itemUG = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.itemTG = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.itemBearbeiter = New DevExpress.XtraLayout.LayoutControlItem()
+        Me.grpTeilgebiete = New DevExpress.XtraLayout.LayoutControlGroup()
+        Me.itemListe = New DevExpress.XtraLayout.LayoutControlItem()
+        CType(Me.LayoutMain, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.LayoutMain.SuspendLayout()
+        CType(Me.txtArt, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtJahr, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtUG, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtTG, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtBearbeiter, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ListBox, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.Root, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.grpAuswahl, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.itemArt, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.itemJahr, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.itemUG, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.itemTG, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.itemBearbeiter, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.grpTeilgebiete, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.itemListe, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'LayoutMain
+        '
+        Me.LayoutMain.Controls.Add(Me.txtArt)
+        Me.LayoutMain.Controls.Add(Me.txtJahr)
+        Me.LayoutMain.Controls.Add(Me.txtUG)
+        Me.LayoutMain.Controls.Add(Me.txtTG)
+        Me.LayoutMain.Controls.Add(Me.txtBearbeiter)
+        Me.LayoutMain.Controls.Add(Me.ListBox)
+        Me.LayoutMain.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.LayoutMain.Location = New System.Drawing.Point(0, 0)
+        Me.LayoutMain.Name = "LayoutMain"
+        Me.LayoutMain.Root = Me.Root
+        Me.LayoutMain.Size = New System.Drawing.Size(295, 525)
+        Me.LayoutMain.TabIndex = 0
+        Me.LayoutMain.Text = "LayoutMain"
+        '
+        'txtArt
+        '
+        Me.txtArt.AccessibleDescription = "Art, deren Bewertungen bearbeitet werden."
+        Me.txtArt.AccessibleName = "Art"
+        Me.txtArt.Location = New System.Drawing.Point(90, 24)
+        Me.txtArt.Name = "txtArt"
+        Me.txtArt.Size = New System.Drawing.Size(199, 22)
+        Me.txtArt.TabIndex = 0
+        Me.txtArt.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Unbound
+        '
+        'txtJahr
+        '
+        Me.txtJahr.AccessibleDescription = "Jahr, für das die Bewertungen gelten."
+        Me.txtJahr.AccessibleName = "Jahr"
+        Me.txtJahr.Location = New System.Drawing.Point(90, 50)
+        Me.txtJahr.Name = "txtJahr"
+        Me.txtJahr.Size = New System.Drawing.Size(199, 22)
+        Me.txtJahr.TabIndex = 1
+        Me.txtJahr.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Unbound
+        '
+        'txtUG
+        '
+        Me.txtUG.AccessibleDescription = "Untersuchungsgebiet, das bearbeitet wird."
+        Me.txtUG.AccessibleName = "Untersuchungsgebiet"
+        Me.txtUG.Location = New System.Drawing.Point(90, 76)
+        Me.txtUG.Name = "txtUG"
+        Me.txtUG.Size = New System.Drawing.Size(199, 22)
+        Me.txtUG.TabIndex = 2
+        Me.txtUG.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Unbound
+        '
+        'txtTG
+        '
+        Me.txtTG.AccessibleDescription = "Teilgebiet innerhalb des Untersuchungsgebietes."
+        Me.txtTG.AccessibleName = "Teilgebiet"
+        Me.txtTG.Location = New System.Drawing.Point(90, 102)
+        Me.txtTG.Name = "txtTG"
+        Me.txtTG.Size = New System.Drawing.Size(199, 22)
+        Me.txtTG.TabIndex = 3
+        Me.txtTG.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Unbound
+        '
+        'txtBearbeiter
+        '
+        Me.txtBearbeiter.AccessibleDescription = "Bearbeiter, dessen Daten angezeigt werden."
+        Me.txtBearbeiter.AccessibleName = "Bearbeiter"
+        Me.txtBearbeiter.Location = New System.Drawing.Point(90, 128)
+        Me.txtBearbeiter.Name = "txtBearbeiter"
+        Me.txtBearbeiter.Size = New System.Drawing.Size(199, 22)
+        Me.txtBearbeiter.TabIndex = 4
+        Me.txtBearbeiter.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Unbound
+        '
+        'ListBox
+        '
+        Me.ListBox.AccessibleDescription = "Wählt eines der Teilgebiete des Untersuchungsgebietes aus."
+        Me.ListBox.AccessibleName = "Teilgebiete"
+        Me.ListBox.Location = New System.Drawing.Point(12, 194)
+        Me.ListBox.Name = "ListBox"
+        Me.ListBox.Size = New System.Drawing.Size(271, 311)
+        Me.ListBox.SortOrder = System.Windows.Forms.SortOrder.Ascending
+        Me.ListBox.StyleController = Me.LayoutMain
+        Me.ListBox.TabIndex = 5
+        '
+        'Root
+        '
+        Me.Root.EnableIndentsWithoutBorders = DevExpress.Utils.DefaultBoolean.[True]
+        Me.Root.GroupBordersVisible = False
+        Me.Root.Items.AddRange(New DevExpress.XtraLayout.BaseLayoutItem() {Me.grpAuswahl, Me.grpTeilgebiete})
+        Me.Root.LayoutMode = DevExpress.XtraLayout.Utils.LayoutMode.Table
+        Me.Root.Name = "Root"
+        Me.Root.OptionsTableLayoutGroup.ShrinkEmptyAutoSizeDefinition = DevExpress.Utils.DefaultBoolean.[True]
+        Me.Root.OptionsTableLayoutGroup.ColumnDefinitions.AddRange(New DevExpress.XtraLayout.ColumnDefinition() {New DevExpress.XtraLayout.ColumnDefinition() With {.SizeType = System.Windows.Forms.SizeType.Percent, .Width = 100.0R}})
+        Me.Root.OptionsTableLayoutGroup.RowDefinitions.AddRange(New DevExpress.XtraLayout.RowDefinition() {New DevExpress.XtraLayout.RowDefinition() With {.SizeType = System.Windows.Forms.SizeType.AutoSize}, New DevExpress.XtraLayout.RowDefinition() With {.SizeType = System.Windows.Forms.SizeType.Percent, .Height = 100.0R}})
+        Me.Root.Size = New System.Drawing.Size(295, 525)
+        Me.Root.TextVisible = False
+        '
+        'grpAuswahl
+        '
+        Me.grpAuswahl.GroupStyle = DevExpress.Utils.GroupStyle.Card
+        Me.grpAuswahl.HeaderButtonsLocation = DevExpress.Utils.GroupElementLocation.AfterText
+        Me.grpAuswahl.Items.AddRange(New DevExpress.XtraLayout.BaseLayoutItem() {Me.itemArt, Me.itemJahr, Me.itemUG, Me.itemTG, Me.itemBearbeiter})
+        Me.grpAuswahl.Location = New System.Drawing.Point(0, 0)
+        Me.grpAuswahl.Name = "grpAuswahl"
+        Me.grpAuswahl.OptionsTableLayoutItem.ColumnIndex = 0
+        Me.grpAuswahl.OptionsTableLayoutItem.RowIndex = 0
+        Me.grpAuswahl.Size = New System.Drawing.Size(295, 24)
+        Me.grpAuswahl.Text = "FFH-Monitoring Bewertungen"
+        Me.grpAuswahl.LayoutMode = DevExpress.XtraLayout.Utils.LayoutMode.Table
+        Me.grpAuswahl.OptionsTableLayoutGroup.ColumnDefinitions.AddRange(New DevExpress.XtraLayout.ColumnDefinition() {New DevExpress.XtraLayout.ColumnDefinition() With {.SizeType = System.Windows.Forms.SizeType.Percent, .Width = 100.0R}})
+        Me.grpAuswahl.OptionsTableLayoutGroup.RowDefinitions.AddRange(New DevExpress.XtraLayout.RowDefinition() {New DevExpress.XtraLayout.RowDefinition() With {.SizeType = System.Windows.Forms.SizeType.AutoSize}, New DevExpress.XtraLayout.RowDefinition() With {.SizeType = System.Windows.Forms.SizeType.AutoSize}, New DevExpress.XtraLayout.RowDefinition() With {.SizeType = System.Windows.Forms.SizeType.AutoSize}, New DevExpress.XtraLayout.RowDefinition() With {.SizeType = System.Windows.Forms.SizeType.AutoSize}, New DevExpress.XtraLayout.RowDefinition() With {.SizeType = System.Windows.Forms.SizeType.AutoSize}})
+        '
+        'itemArt
+        '
+        Me.itemArt.Control = Me.txtArt
+        Me.itemArt.Location = New System.Drawing.Point(0, 0)
+        Me.itemArt.Name = "itemArt"
+        Me.itemArt.OptionsTableLayoutItem.ColumnIndex = 0
+        Me.itemArt.OptionsTableLayoutItem.RowIndex = 0
+        Me.itemArt.Size = New System.Drawing.Size(295, 24)
+        Me.itemArt.Text = "&Art"
+        '
+        'itemJahr
+        '
+        Me.itemJahr.Control = Me.txtJahr
+        Me.itemJahr.Location = New System.Drawing.Point(0, 0)
+        Me.itemJahr.Name = "itemJahr"
+        Me.itemJahr.OptionsTableLayoutItem.ColumnIndex = 0
+        Me.itemJahr.OptionsTableLayoutItem.RowIndex = 1
+        Me.itemJahr.Size = New System.Drawing.Size(295, 24)
+        Me.itemJahr.Text = "&Jahr"
+        '
+        'itemUG
+        '
+        Me.itemUG.Control = Me.txtUG
+        Me.itemUG.Location = New System.Drawing.Point(0, 0)
+        Me.itemUG.Name = "itemUG"
+        Me.itemUG.OptionsTableLayoutItem.ColumnIndex = 0
+        Me.itemUG.OptionsTableLayoutItem.RowIndex = 2
+        Me.itemUG.Size = New System.Drawing.Size(295, 24)
+        Me.itemUG.Text = "&UG"
+        '
+        'itemTG
+        '
+        Me.itemTG.Control = Me.txtTG
+        Me.itemTG.Location = New System.Drawing.Point(0, 0)
+        Me.itemTG.Name = "itemTG"
+        Me.itemTG.OptionsTableLayoutItem.ColumnIndex = 0
+        Me.itemTG.OptionsTableLayoutItem.RowIndex = 3
+        Me.itemTG.Size = New System.Drawing.Size(295, 24)
+        Me.itemTG.Text = "&TG"
+        '
+        'itemBearbeiter
+        '
+        Me.itemBearbeiter.Control = Me.txtBearbeiter
+        Me.itemBearbeiter.Location = New System.Drawing.Point(0, 0)
+        Me.itemBearbeiter.Name = "itemBearbeiter"
+        Me.itemBearbeiter.OptionsTableLayoutItem.ColumnIndex = 0
+        Me.itemBearbeiter.OptionsTableLayoutItem.RowIndex = 4
+        Me.itemBearbeiter.Size = New System.Drawing.Size(295, 24)
+        Me.itemBearbeiter.Text = "&Bearbeiter"
+        '
+        'grpTeilgebiete
+        '
+        Me.grpTeilgebiete.GroupStyle = DevExpress.Utils.GroupStyle.Card
+        Me.grpTeilgebiete.HeaderButtonsLocation = DevExpress.Utils.GroupElementLocation.AfterText
+        Me.grpTeilgebiete.Items.AddRange(New DevExpress.XtraLayout.BaseLayoutItem() {Me.itemListe})
+        Me.grpTeilgebiete.Location = New System.Drawing.Point(0, 0)
+        Me.grpTeilgebiete.Name = "grpTeilgebiete"
+        Me.grpTeilgebiete.OptionsTableLayoutItem.ColumnIndex = 0
+        Me.grpTeilgebiete.OptionsTableLayoutItem.RowIndex = 1
+        Me.grpTeilgebiete.Size = New System.Drawing.Size(295, 24)
+        Me.grpTeilgebiete.Text = "Zugehörige Teilgebiete"
+        '
+        'itemListe
+        '
+        Me.itemListe.Control = Me.ListBox
+        Me.itemListe.Location = New System.Drawing.Point(0, 0)
+        Me.itemListe.Name = "itemListe"
+        Me.itemListe.Size = New System.Drawing.Size(295, 24)
+        Me.itemListe.TextVisible = False
+        '
+        'FFH_Selector
+        '
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Inherit
+        Me.Controls.Add(Me.LayoutMain)
+        Me.Name = "FFH_Selector"
+        Me.Size = New System.Drawing.Size(295, 525)
+        CType(Me.LayoutMain, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.LayoutMain.ResumeLayout(False)
+        CType(Me.txtArt, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtJahr, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtUG, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtTG, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtBearbeiter, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ListBox, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.Root, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.grpAuswahl, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.itemArt, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.itemJahr, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.itemUG, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.itemTG, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.itemBearbeiter, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.grpTeilgebiete, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.itemListe, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+
+    End Sub
+
+    Friend WithEvents LayoutMain As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents txtArt As NORNERIO.Standard.Controls.DevEx.FilterTextBox
+    Friend WithEvents txtJahr As NORNERIO.Standard.Controls.DevEx.FilterTextBox
+    Friend WithEvents txtUG As NORNERIO.Standard.Controls.DevEx.FilterTextBox
+    Friend WithEvents txtTG As NORNERIO.Standard.Controls.DevEx.FilterTextBox
+    Friend WithEvents txtBearbeiter As NORNERIO.Standard.Controls.DevEx.FilterTextBox
+    Friend WithEvents ListBox As DevExpress.XtraEditors.ListBoxControl
+    Friend WithEvents Root As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents grpAuswahl As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents itemArt As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemJahr As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemUG As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemTG As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents itemBearbeiter As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents grpTeilgebiete As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents itemListe As DevExpress.XtraLayout.LayoutControlItem
+End Class
+End Namespace

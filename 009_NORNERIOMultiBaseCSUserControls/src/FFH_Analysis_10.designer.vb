@@ -1,0 +1,419 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class FFH_Analysis_10
+    Inherits System.Windows.Forms.UserControl
+
+    'UserControl overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FFH_Analysis_10))
+        Me.txtEndJahr = New NORNERIO.Standard.Controls.Eingabe()
+        Me.txtStartJahr = New NORNERIO.Standard.Controls.Eingabe()
+        Me.ToolTip = New System.Windows.Forms.ToolTip(Me.components)
+        Me.Panel1 = New ComponentFactory.Krypton.Toolkit.KryptonPanel()
+        Me.KryptonHeader2 = New ComponentFactory.Krypton.Toolkit.KryptonHeader()
+        Me.cboBundesland = New NORNERIO.Standard.Controls.Eingabe()
+        Me.txtArt = New NORNERIO.Standard.Controls.FilterTextBox()
+        Me.cboJahr = New NORNERIO.Standard.Controls.Eingabe()
+        CType(Me.Panel1, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.Panel1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'txtEndJahr
+        '
+        Me.txtEndJahr.AccessibleName = "Endzeitraum:"
+        Me.txtEndJahr.AccessibleRole = System.Windows.Forms.AccessibleRole.DropList
+        Me.txtEndJahr.AllowedChars = "0123456789"
+        Me.txtEndJahr.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.txtEndJahr.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
+        Me.txtEndJahr.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
+        Me.txtEndJahr.BackGroundColor = System.Drawing.Color.Empty
+        Me.txtEndJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.none
+        Me.txtEndJahr.ButtonImageUser = Nothing
+        Me.txtEndJahr.ButtonTabStop = False
+        Me.txtEndJahr.ButtonToolTip = ""
+        Me.txtEndJahr.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
+        Me.txtEndJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ALLE_WERTE_NUR_CHECKLIST_ITEMS_CHECKEN
+        Me.txtEndJahr.ContextMenuInt = Nothing
+        Me.txtEndJahr.DisplayMember = ""
+        Me.txtEndJahr.DisplayText = ""
+        Me.txtEndJahr.DropDownWidth = 80
+        Me.txtEndJahr.EingabeToolTip = ""
+        Me.txtEndJahr.Einheit = "Label1"
+        Me.txtEndJahr.EinheitWidth = 30
+        Me.txtEndJahr.FileDialog_FileFilter = "Alle Dateien|*.*"
+        Me.txtEndJahr.FileDialog_FilterIndex = 1
+        Me.txtEndJahr.FileDialog_FolderBrowserDescription = "Bitte wählen Sie ein Verzeichnis aus."
+        Me.txtEndJahr.FileDialog_ShowNewFolderButton = True
+        Me.txtEndJahr.ForeColor = System.Drawing.Color.Coral
+        Me.txtEndJahr.IsButtonEnabled = True
+        Me.txtEndJahr.IsButtonVisible = False
+        Me.txtEndJahr.IsCheckForDistinctValues = True
+        Me.txtEndJahr.IsCheckForListItems = False
+        Me.txtEndJahr.IsDisableEvents = False
+        Me.txtEndJahr.IsEinheitVisible = False
+        Me.txtEndJahr.IsLabelBold = False
+        Me.txtEndJahr.IsLabelVisible = True
+        Me.txtEndJahr.IsMultiLine = False
+        Me.txtEndJahr.IsReadOnly = False
+        Me.txtEndJahr.IsShowActiveBackColor = False
+        Me.txtEndJahr.IsShowReadOnlyBackColor = True
+        Me.txtEndJahr.IsSorted = True
+        Me.txtEndJahr.IsUseAdjustWidthComboBox = True
+        Me.txtEndJahr.Label = "Endzeitraum:"
+        Me.txtEndJahr.LabelWidth = 120
+        Me.txtEndJahr.Location = New System.Drawing.Point(21, 54)
+        Me.txtEndJahr.Margin = New System.Windows.Forms.Padding(0)
+        Me.txtEndJahr.MaxLength = 0
+        Me.txtEndJahr.MinimumSize = New System.Drawing.Size(0, 21)
+        Me.txtEndJahr.Name = "txtEndJahr"
+        Me.txtEndJahr.OLEDBConnection = Nothing
+        Me.txtEndJahr.Scrollbars = System.Windows.Forms.ScrollBars.None
+        Me.txtEndJahr.SelectOnFocus = True
+        Me.txtEndJahr.SelectSQL = ""
+        Me.txtEndJahr.Size = New System.Drawing.Size(262, 21)
+        Me.txtEndJahr.TabIndex = 1
+        Me.txtEndJahr.TagExt = Nothing
+        Me.txtEndJahr.TextActiveBackColor = System.Drawing.Color.White
+        Me.txtEndJahr.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
+        Me.txtEndJahr.TextBackColor = System.Drawing.Color.White
+        Me.txtEndJahr.TextBorderColor = Nothing
+        Me.txtEndJahr.TextColor = System.Drawing.Color.Black
+        Me.txtEndJahr.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
+        Me.txtEndJahr.TextReadOnlyColor = System.Drawing.Color.Gray
+        Me.txtEndJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.eCombobox
+        Me.txtEndJahr.Value = ""
+        Me.txtEndJahr.ValueMember = ""
+        '
+        'txtStartJahr
+        '
+        Me.txtStartJahr.AccessibleName = "Startzeitraum:"
+        Me.txtStartJahr.AccessibleRole = System.Windows.Forms.AccessibleRole.DropList
+        Me.txtStartJahr.AllowedChars = "0123456789"
+        Me.txtStartJahr.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.txtStartJahr.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
+        Me.txtStartJahr.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
+        Me.txtStartJahr.BackGroundColor = System.Drawing.Color.Empty
+        Me.txtStartJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.none
+        Me.txtStartJahr.ButtonImageUser = Nothing
+        Me.txtStartJahr.ButtonTabStop = False
+        Me.txtStartJahr.ButtonToolTip = ""
+        Me.txtStartJahr.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
+        Me.txtStartJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ALLE_WERTE_NUR_CHECKLIST_ITEMS_CHECKEN
+        Me.txtStartJahr.ContextMenuInt = Nothing
+        Me.txtStartJahr.DisplayMember = ""
+        Me.txtStartJahr.DisplayText = ""
+        Me.txtStartJahr.DropDownWidth = 80
+        Me.txtStartJahr.EingabeToolTip = ""
+        Me.txtStartJahr.Einheit = "Label1"
+        Me.txtStartJahr.EinheitWidth = 30
+        Me.txtStartJahr.FileDialog_FileFilter = "Alle Dateien|*.*"
+        Me.txtStartJahr.FileDialog_FilterIndex = 1
+        Me.txtStartJahr.FileDialog_FolderBrowserDescription = "Bitte wählen Sie ein Verzeichnis aus."
+        Me.txtStartJahr.FileDialog_ShowNewFolderButton = True
+        Me.txtStartJahr.ForeColor = System.Drawing.Color.Coral
+        Me.txtStartJahr.IsButtonEnabled = True
+        Me.txtStartJahr.IsButtonVisible = False
+        Me.txtStartJahr.IsCheckForDistinctValues = True
+        Me.txtStartJahr.IsCheckForListItems = False
+        Me.txtStartJahr.IsDisableEvents = False
+        Me.txtStartJahr.IsEinheitVisible = False
+        Me.txtStartJahr.IsLabelBold = False
+        Me.txtStartJahr.IsLabelVisible = True
+        Me.txtStartJahr.IsMultiLine = False
+        Me.txtStartJahr.IsReadOnly = False
+        Me.txtStartJahr.IsShowActiveBackColor = False
+        Me.txtStartJahr.IsShowReadOnlyBackColor = True
+        Me.txtStartJahr.IsSorted = True
+        Me.txtStartJahr.IsUseAdjustWidthComboBox = True
+        Me.txtStartJahr.Label = "Startzeitraum:"
+        Me.txtStartJahr.LabelWidth = 120
+        Me.txtStartJahr.Location = New System.Drawing.Point(21, 28)
+        Me.txtStartJahr.Margin = New System.Windows.Forms.Padding(0)
+        Me.txtStartJahr.MaxLength = 0
+        Me.txtStartJahr.MinimumSize = New System.Drawing.Size(0, 21)
+        Me.txtStartJahr.Name = "txtStartJahr"
+        Me.txtStartJahr.OLEDBConnection = Nothing
+        Me.txtStartJahr.Scrollbars = System.Windows.Forms.ScrollBars.None
+        Me.txtStartJahr.SelectOnFocus = True
+        Me.txtStartJahr.SelectSQL = ""
+        Me.txtStartJahr.Size = New System.Drawing.Size(262, 21)
+        Me.txtStartJahr.TabIndex = 0
+        Me.txtStartJahr.TagExt = Nothing
+        Me.txtStartJahr.TextActiveBackColor = System.Drawing.Color.White
+        Me.txtStartJahr.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
+        Me.txtStartJahr.TextBackColor = System.Drawing.Color.White
+        Me.txtStartJahr.TextBorderColor = Nothing
+        Me.txtStartJahr.TextColor = System.Drawing.Color.Black
+        Me.txtStartJahr.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
+        Me.txtStartJahr.TextReadOnlyColor = System.Drawing.Color.Gray
+        Me.txtStartJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.eCombobox
+        Me.txtStartJahr.Value = ""
+        Me.txtStartJahr.ValueMember = ""
+        '
+        'Panel1
+        '
+        Me.Panel1.Controls.Add(Me.cboBundesland)
+        Me.Panel1.Controls.Add(Me.txtArt)
+        Me.Panel1.Controls.Add(Me.cboJahr)
+        Me.Panel1.Controls.Add(Me.KryptonHeader2)
+        Me.Panel1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Panel1.Location = New System.Drawing.Point(0, 0)
+        Me.Panel1.Name = "Panel1"
+        Me.Panel1.PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.ControlClient
+        Me.Panel1.Size = New System.Drawing.Size(254, 465)
+        Me.Panel1.TabIndex = 5
+        '
+        'KryptonHeader2
+        '
+        Me.KryptonHeader2.Dock = System.Windows.Forms.DockStyle.Top
+        Me.KryptonHeader2.HeaderStyle = ComponentFactory.Krypton.Toolkit.HeaderStyle.Secondary
+        Me.KryptonHeader2.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.KryptonHeader2.Location = New System.Drawing.Point(0, 0)
+        Me.KryptonHeader2.Name = "KryptonHeader2"
+        Me.KryptonHeader2.Size = New System.Drawing.Size(254, 22)
+        Me.KryptonHeader2.TabIndex = 11
+        Me.KryptonHeader2.Values.Description = ""
+        Me.KryptonHeader2.Values.Heading = "Optionen"
+        Me.KryptonHeader2.Values.Image = Nothing
+        '
+        'cboBundesland
+        '
+        Me.cboBundesland.AccessibleName = "Bundesland"
+        Me.cboBundesland.AccessibleRole = System.Windows.Forms.AccessibleRole.DropList
+        Me.cboBundesland.AllowedChars = ""
+        Me.cboBundesland.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cboBundesland.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
+        Me.cboBundesland.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
+        Me.cboBundesland.BackGroundColor = System.Drawing.Color.Empty
+        Me.cboBundesland.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.none
+        Me.cboBundesland.ButtonImageUser = Nothing
+        Me.cboBundesland.ButtonTabStop = False
+        Me.cboBundesland.ButtonToolTip = ""
+        Me.cboBundesland.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
+        Me.cboBundesland.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ALLE_WERTE_NUR_CHECKLIST_ITEMS_CHECKEN
+        Me.cboBundesland.ContextMenuInt = Nothing
+        Me.cboBundesland.DisplayMember = ""
+        Me.cboBundesland.DisplayText = ""
+        Me.cboBundesland.DropDownWidth = 80
+        Me.cboBundesland.EingabeToolTip = ""
+        Me.cboBundesland.Einheit = "Label1"
+        Me.cboBundesland.EinheitWidth = 30
+        Me.cboBundesland.FileDialog_FileFilter = "Alle Dateien|*.*"
+        Me.cboBundesland.FileDialog_FilterIndex = 1
+        Me.cboBundesland.FileDialog_FolderBrowserDescription = "Bitte wählen Sie ein Verzeichnis aus."
+        Me.cboBundesland.FileDialog_ShowNewFolderButton = True
+        Me.cboBundesland.ForeColor = System.Drawing.Color.Coral
+        Me.cboBundesland.IsButtonEnabled = True
+        Me.cboBundesland.IsButtonVisible = False
+        Me.cboBundesland.IsCheckForDistinctValues = True
+        Me.cboBundesland.IsCheckForListItems = False
+        Me.cboBundesland.IsDisableEvents = False
+        Me.cboBundesland.IsEinheitVisible = False
+        Me.cboBundesland.IsLabelBold = False
+        Me.cboBundesland.IsLabelVisible = True
+        Me.cboBundesland.IsMultiLine = False
+        Me.cboBundesland.IsReadOnly = False
+        Me.cboBundesland.IsShowActiveBackColor = False
+        Me.cboBundesland.IsShowReadOnlyBackColor = True
+        Me.cboBundesland.IsSorted = True
+        Me.cboBundesland.IsUseAdjustWidthComboBox = True
+        Me.cboBundesland.Label = "Bundesland"
+        Me.cboBundesland.LabelWidth = 100
+        Me.cboBundesland.Location = New System.Drawing.Point(3, 82)
+        Me.cboBundesland.Margin = New System.Windows.Forms.Padding(3, 3, 8, 3)
+        Me.cboBundesland.MaxLength = 0
+        Me.cboBundesland.MinimumSize = New System.Drawing.Size(0, 21)
+        Me.cboBundesland.Name = "cboBundesland"
+        Me.cboBundesland.OLEDBConnection = Nothing
+        Me.cboBundesland.Scrollbars = System.Windows.Forms.ScrollBars.None
+        Me.cboBundesland.SelectOnFocus = True
+        Me.cboBundesland.SelectSQL = ""
+        Me.cboBundesland.Size = New System.Drawing.Size(243, 21)
+        Me.cboBundesland.TabIndex = 14
+        Me.cboBundesland.TagExt = Nothing
+        Me.cboBundesland.TextActiveBackColor = System.Drawing.Color.White
+        Me.cboBundesland.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
+        Me.cboBundesland.TextBackColor = System.Drawing.Color.White
+        Me.cboBundesland.TextBorderColor = Nothing
+        Me.cboBundesland.TextColor = System.Drawing.Color.Black
+        Me.cboBundesland.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
+        Me.cboBundesland.TextReadOnlyColor = System.Drawing.Color.Gray
+        Me.cboBundesland.Type = NORNERIO.Standard.Controls.Eingabe.eType.eCombobox
+        Me.cboBundesland.Value = ""
+        Me.cboBundesland.ValueMember = ""
+        '
+        'txtArt
+        '
+        Me.txtArt.AccessibleName = "Art"
+        Me.txtArt.AccessibleRole = System.Windows.Forms.AccessibleRole.ComboBox
+        Me.txtArt.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.txtArt.BackColor = System.Drawing.Color.White
+        Me.txtArt.ButtonTabStop = False
+        Me.txtArt.ButtonToolTip = "Art auswählen"
+        Me.txtArt.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
+        Me.txtArt.DataFilter = ""
+        Me.txtArt.DataTable = Nothing
+        Me.txtArt.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.immer_kompletten_Datatable_Dropdown_hinzufügen
+        Me.txtArt.DisplayMember = ""
+        Me.txtArt.ExcludeSearchColumns = CType(resources.GetObject("txtArt.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
+        Me.txtArt.InfoText = ""
+        Me.txtArt.IsButtonEnabled = True
+        Me.txtArt.IsClosePopupIfNone = True
+        Me.txtArt.IsLabelBold = False
+        Me.txtArt.IsLabelVisible = True
+        Me.txtArt.IsOpenPopupIfNone = True
+        Me.txtArt.IsReadOnly = False
+        Me.txtArt.IsResetTextOnValidate = True
+        Me.txtArt.IsShowActiveBackColor = False
+        Me.txtArt.IsShowAllIfNone = False
+        Me.txtArt.IsShowAllIfOnlyOneLeft = False
+        Me.txtArt.IsShowInfoTextTooltip = False
+        Me.txtArt.IsShowListToolTips = True
+        Me.txtArt.IsShowReadOnlyBackColor = True
+        Me.txtArt.IsSorted = True
+        Me.txtArt.Label = "Art"
+        Me.txtArt.LabelWidth = 100
+        Me.txtArt.ListTimerInterval = 400
+        Me.txtArt.ListToolTipsDelay = 1000
+        Me.txtArt.ListToolTipsPositionDelta_X = 10
+        Me.txtArt.ListToolTipsPositionDelta_Y = 24
+        Me.txtArt.Location = New System.Drawing.Point(3, 28)
+        Me.txtArt.Margin = New System.Windows.Forms.Padding(3, 3, 8, 3)
+        Me.txtArt.MinimumSize = New System.Drawing.Size(0, 21)
+        Me.txtArt.Name = "txtArt"
+        Me.txtArt.OnlySearchColumns = CType(resources.GetObject("txtArt.OnlySearchColumns"), System.Collections.Generic.List(Of String))
+        Me.txtArt.OwnerForm = Nothing
+        Me.txtArt.PopupMinimumWidth = 300
+        Me.txtArt.SearchInText = True
+        Me.txtArt.SearchInValueMember = True
+        Me.txtArt.SearchOnlyDisplayMember = False
+        Me.txtArt.SelectOnFocus = True
+        Me.txtArt.Size = New System.Drawing.Size(243, 21)
+        Me.txtArt.SortDirection = System.ComponentModel.ListSortDirection.Ascending
+        Me.txtArt.SortedColumn = ""
+        Me.txtArt.TabIndex = 12
+        Me.txtArt.TagExt = Nothing
+        Me.txtArt.TextActiveBackColor = System.Drawing.Color.White
+        Me.txtArt.TextBackColor = System.Drawing.Color.White
+        Me.txtArt.TextBorderColor = Nothing
+        Me.txtArt.TextColor = System.Drawing.Color.Black
+        Me.txtArt.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
+        Me.txtArt.TextReadOnlyColor = System.Drawing.Color.Black
+        Me.txtArt.Ticks = CType(0, Long)
+        Me.txtArt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.textbox
+        Me.txtArt.Value = ""
+        Me.txtArt.ValueMember = ""
+        Me.txtArt.VisibleColumns = CType(resources.GetObject("txtArt.VisibleColumns"), System.Collections.Generic.List(Of String))
+        Me.txtArt.WatermarkText = ""
+        '
+        'cboJahr
+        '
+        Me.cboJahr.AccessibleName = "Zeitraum"
+        Me.cboJahr.AccessibleRole = System.Windows.Forms.AccessibleRole.DropList
+        Me.cboJahr.AllowedChars = "0123456789"
+        Me.cboJahr.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cboJahr.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
+        Me.cboJahr.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
+        Me.cboJahr.BackGroundColor = System.Drawing.Color.Empty
+        Me.cboJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.none
+        Me.cboJahr.ButtonImageUser = Nothing
+        Me.cboJahr.ButtonTabStop = False
+        Me.cboJahr.ButtonToolTip = ""
+        Me.cboJahr.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
+        Me.cboJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ALLE_WERTE_NUR_CHECKLIST_ITEMS_CHECKEN
+        Me.cboJahr.ContextMenuInt = Nothing
+        Me.cboJahr.DisplayMember = ""
+        Me.cboJahr.DisplayText = ""
+        Me.cboJahr.DropDownWidth = 80
+        Me.cboJahr.EingabeToolTip = ""
+        Me.cboJahr.Einheit = "Label1"
+        Me.cboJahr.EinheitWidth = 30
+        Me.cboJahr.FileDialog_FileFilter = "Alle Dateien|*.*"
+        Me.cboJahr.FileDialog_FilterIndex = 1
+        Me.cboJahr.FileDialog_FolderBrowserDescription = "Bitte wählen Sie ein Verzeichnis aus."
+        Me.cboJahr.FileDialog_ShowNewFolderButton = True
+        Me.cboJahr.ForeColor = System.Drawing.Color.Coral
+        Me.cboJahr.IsButtonEnabled = True
+        Me.cboJahr.IsButtonVisible = False
+        Me.cboJahr.IsCheckForDistinctValues = True
+        Me.cboJahr.IsCheckForListItems = False
+        Me.cboJahr.IsDisableEvents = False
+        Me.cboJahr.IsEinheitVisible = False
+        Me.cboJahr.IsLabelBold = False
+        Me.cboJahr.IsLabelVisible = True
+        Me.cboJahr.IsMultiLine = False
+        Me.cboJahr.IsReadOnly = False
+        Me.cboJahr.IsShowActiveBackColor = False
+        Me.cboJahr.IsShowReadOnlyBackColor = True
+        Me.cboJahr.IsSorted = True
+        Me.cboJahr.IsUseAdjustWidthComboBox = True
+        Me.cboJahr.Label = "Zeitraum"
+        Me.cboJahr.LabelWidth = 100
+        Me.cboJahr.Location = New System.Drawing.Point(3, 55)
+        Me.cboJahr.Margin = New System.Windows.Forms.Padding(3, 3, 8, 3)
+        Me.cboJahr.MaxLength = 0
+        Me.cboJahr.MinimumSize = New System.Drawing.Size(0, 21)
+        Me.cboJahr.Name = "cboJahr"
+        Me.cboJahr.OLEDBConnection = Nothing
+        Me.cboJahr.Scrollbars = System.Windows.Forms.ScrollBars.None
+        Me.cboJahr.SelectOnFocus = True
+        Me.cboJahr.SelectSQL = ""
+        Me.cboJahr.Size = New System.Drawing.Size(243, 21)
+        Me.cboJahr.TabIndex = 13
+        Me.cboJahr.TagExt = Nothing
+        Me.cboJahr.TextActiveBackColor = System.Drawing.Color.White
+        Me.cboJahr.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
+        Me.cboJahr.TextBackColor = System.Drawing.Color.White
+        Me.cboJahr.TextBorderColor = Nothing
+        Me.cboJahr.TextColor = System.Drawing.Color.Black
+        Me.cboJahr.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
+        Me.cboJahr.TextReadOnlyColor = System.Drawing.Color.Gray
+        Me.cboJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.eCombobox
+        Me.cboJahr.Value = ""
+        Me.cboJahr.ValueMember = ""
+        '
+        'FFH_Analysis_10
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.Controls.Add(Me.Panel1)
+        Me.Name = "FFH_Analysis_10"
+        Me.Size = New System.Drawing.Size(254, 465)
+        CType(Me.Panel1, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.Panel1.ResumeLayout(False)
+        Me.Panel1.PerformLayout()
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents txtEndJahr As Standard.Controls.Eingabe
+    Friend WithEvents txtStartJahr As Standard.Controls.Eingabe
+    Friend WithEvents ToolTip As System.Windows.Forms.ToolTip
+    Friend WithEvents Panel1 As ComponentFactory.Krypton.Toolkit.KryptonPanel
+    Friend WithEvents KryptonHeader2 As ComponentFactory.Krypton.Toolkit.KryptonHeader
+    Friend WithEvents cboBundesland As Standard.Controls.Eingabe
+    Friend WithEvents txtArt As Standard.Controls.FilterTextBox
+    Friend WithEvents cboJahr As Standard.Controls.Eingabe
+End Class

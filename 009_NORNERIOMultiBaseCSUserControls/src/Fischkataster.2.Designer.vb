@@ -1,0 +1,55 @@
+Partial Class Fischkataster
+    Inherits System.Windows.Forms.UserControl
+
+    Friend WithEvents SplitterMain As ComponentFactory.Krypton.Toolkit.KryptonSplitContainer
+    Friend WithEvents panGrid As ComponentFactory.Krypton.Toolkit.KryptonPanel
+    Friend WithEvents HeaderBeobachtungen As ComponentFactory.Krypton.Toolkit.KryptonHeaderGroup
+    Friend WithEvents GridGroupingDaten As NORNERIO.Standard.Controls.GridGroupingEx
+    Friend WithEvents tlpDaten As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents HeaderDaten As ComponentFactory.Krypton.Toolkit.KryptonHeaderGroup
+    Friend WithEvents tlpDaten1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents txtAnlass As NORNERIO.Standard.Controls.FilterTextBox
+    Friend WithEvents txtAnlassSonstiges As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents KryptonLabel2 As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents lblAnlass As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents txtLagebeschreibung As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents txtKoordinate As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents lblLagebeschreibung As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents lblKoordinate As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents txtStreckenlaenge As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents txtAbschnitt As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents txtDatumGenehmigung As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents lblStreckenlaenge As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents txtAktenzeichen As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents lblObereFischereibehoerde As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents lblGewaesser As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents lblAktenzeichen As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents txtGewaesser As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents lblDatumGenehmigung As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents lblAbschnitt As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents tlpDaten2 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents txtStromart As NORNERIO.Standard.Controls.FilterTextBox
+    Friend WithEvents txtBefischer As NORNERIO.Standard.Controls.FilterTextBox
+    Friend WithEvents txtErfassungstyp As NORNERIO.Standard.Controls.FilterTextBox
+    Friend WithEvents txtBemerkungen As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents lblBemerkungen As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents lblErfassungstyp As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents txtFangeffektivitaet As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents txtDatumBefischung As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents lblFangeffektivitaet As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents txtWeitereBefischer As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents lblDatumBefischung As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents lblGeraet As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents lblWeitereBefischer As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents txtGeraet As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents lblBefischer As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents lblStromart As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents cmdRefreshList As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
+    Friend WithEvents cmdBeobachtungAdd As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
+    Friend WithEvents cmdBeobachtungAddNegativ As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
+    Friend WithEvents cmdBeobachtungAddNichtKartiert As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
+    Friend WithEvents cmdColumnSelector As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
+    Friend WithEvents cmdAufnahmeSearch As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
+    Friend WithEvents cmdOrtShowMap As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
+    Friend WithEvents cmdOrtEdit As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
+End Class

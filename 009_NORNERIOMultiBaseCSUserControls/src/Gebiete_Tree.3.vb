@@ -1,0 +1,6 @@
+Partial Public Class Gebiete_Tree
+    Inherits System.Windows.Forms.UserControl
+
+
+
+End Class

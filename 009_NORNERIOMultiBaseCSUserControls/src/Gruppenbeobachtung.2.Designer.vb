@@ -1,0 +1,49 @@
+Partial Class Gruppenbeobachtung
+    Inherits System.Windows.Forms.UserControl
+
+    Friend WithEvents Panel As System.Windows.Forms.Panel
+    Friend WithEvents tlpContainer As TableLayoutPanel
+    Friend WithEvents tlpTop As TableLayoutPanel
+    Friend WithEvents HeaderAllgemein As ComponentFactory.Krypton.Toolkit.KryptonHeaderGroup
+    Friend WithEvents cmdAllgemeinMenu As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
+    Friend WithEvents tlpAllgemein As TableLayoutPanel
+    Friend WithEvents txtMonat As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents lblMonat As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents lblDatum As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents lblHerkunft As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents lblQuelle As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents txtHerkunft As NORNERIO.Standard.Controls.FilterTextBox
+    Friend WithEvents txtQuelle As NORNERIO.Standard.Controls.FilterTextBox
+    Friend WithEvents txtBeobachter As NORNERIO.Standard.Controls.FilterTextBox
+    Friend WithEvents lblBeobachter As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents txtDatum As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents HeaderOrt As ComponentFactory.Krypton.Toolkit.KryptonHeaderGroup
+    Friend WithEvents cmdOrtMenu As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
+    Friend WithEvents cmdOrtRasterAssistent As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
+    Friend WithEvents cmdOrtSearch As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
+    Friend WithEvents cmdOrtShowMap As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
+    Friend WithEvents tlpOrt As TableLayoutPanel
+    Friend WithEvents txtLAEA As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents txtMTB As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents txtY As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents txtX As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents txtOrtsbezeichnung As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents txtHoehe As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents lblHoehe As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents lblBiotop As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents txtBiotop As NORNERIO.Standard.Controls.FilterTextBox
+    Friend WithEvents txtToleranz As NORNERIO.Standard.Controls.FilterTextBox
+    Friend WithEvents lblX As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents lblY As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents lblOrtsbezeichnung As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents lblToleranz As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents lblLAEA As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents txtRegion As NORNERIO.Standard.Controls.FilterTextBox
+    Friend WithEvents lblMTB As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents lblRegion As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents HeaderBeobachtungen As ComponentFactory.Krypton.Toolkit.KryptonHeaderGroup
+    Friend WithEvents cmdBeobachtungAdd As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
+    Friend WithEvents ToolTip As System.Windows.Forms.ToolTip
+    Friend WithEvents PanelGrid As ComponentFactory.Krypton.Toolkit.KryptonPanel
+    Friend WithEvents cmdLock As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
+End Class

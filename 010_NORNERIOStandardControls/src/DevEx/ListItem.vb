@@ -1,0 +1,21 @@
+Namespace DevEx
+Public Class ListItem
+    Public Property Value As Object
+    Public Property DisplayText As String
+    Public Property ShortText As String
+    Public Property Tag As Object
+    Public Sub New(value As Object, displayText As String)
+        Me.Value = value
+        Me.DisplayText = displayText
+    End Sub
+    ''' <summary>
+    ''' Leaves Value and DisplayText as Nothing, so ToString returns Nothing for these items.
+    ''' </summary>
+    Public Sub New(shortText As String)
+        Me.ShortText = shortText
+    End Sub
+    Public Overrides Function ToString() As String
+        Return Me.DisplayText
+    End Function
+End Class
+End Namespace

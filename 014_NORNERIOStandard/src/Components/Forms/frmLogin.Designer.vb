@@ -1,0 +1,263 @@
+Namespace Components.Forms
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmLogin
+    Inherits ComponentFactory.Krypton.Toolkit.KryptonForm
+
+    'Das Formular überschreibt den Löschvorgang, um die Komponentenliste zu bereinigen.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Wird vom Windows Form-Designer benötigt.
+    Private components As System.ComponentModel.IContainer
+
+    'Hinweis: Die folgende Prozedur ist für den Windows Form-Designer erforderlich.
+    'Das Bearbeiten ist mit dem Windows Form-Designer möglich.  
+    'Das Bearbeiten mit dem Code-Editor ist nicht möglich.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.FormFooter = New NORNERIO.Standard.Controls.FormFooter()
+        Me.PanelInput = New ComponentFactory.Krypton.Toolkit.KryptonPanel()
+        Me.txtPassword = New NORNERIO.Standard.Controls.Eingabe()
+        Me.txtUserName = New NORNERIO.Standard.Controls.Eingabe()
+        Me.KryptonHeader = New ComponentFactory.Krypton.Toolkit.KryptonHeader()
+        Me.lblCaption = New ComponentFactory.Krypton.Toolkit.KryptonLabel()
+        CType(Me.PanelInput, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.PanelInput.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'FormFooter
+        '
+        Me.FormFooter.ApplyButtonEnabled = True
+        Me.FormFooter.ApplyButtonText = "&Übernehmen"
+        Me.FormFooter.ApplyButtonVisible = False
+        Me.FormFooter.BackColor = System.Drawing.SystemColors.Control
+        Me.FormFooter.BackgroundColor = System.Drawing.SystemColors.Control
+        Me.FormFooter.CancelButtonEnabled = True
+        Me.FormFooter.CancelButtonText = "&Abbrechen"
+        Me.FormFooter.CancelButtonVisible = True
+        Me.FormFooter.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.FormFooter.HelpButtonEnabled = True
+        Me.FormFooter.HelpButtonText = "&Hilfe"
+        Me.FormFooter.HelpButtonVisible = False
+        Me.FormFooter.LabelText = ""
+        Me.FormFooter.LabelVisible = False
+        Me.FormFooter.LineColor = System.Drawing.SystemColors.ControlDarkDark
+        Me.FormFooter.Location = New System.Drawing.Point(0, 125)
+        Me.FormFooter.MaximumSize = New System.Drawing.Size(2000, 38)
+        Me.FormFooter.MinimumSize = New System.Drawing.Size(300, 38)
+        Me.FormFooter.Name = "FormFooter"
+        Me.FormFooter.OKButtonEnabled = True
+        Me.FormFooter.OKButtonText = "&OK"
+        Me.FormFooter.OKButtonVisible = True
+        Me.FormFooter.ProgressMaximum = 100
+        Me.FormFooter.ProgressMinimum = 0
+        Me.FormFooter.ProgressStep = 10
+        Me.FormFooter.ProgressValue = 0
+        Me.FormFooter.ProgressVisible = False
+        Me.FormFooter.Size = New System.Drawing.Size(432, 38)
+        Me.FormFooter.TabIndex = 0
+        '
+        'PanelInput
+        '
+        Me.PanelInput.Controls.Add(Me.lblCaption)
+        Me.PanelInput.Controls.Add(Me.txtPassword)
+        Me.PanelInput.Controls.Add(Me.txtUserName)
+        Me.PanelInput.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.PanelInput.Location = New System.Drawing.Point(0, 22)
+        Me.PanelInput.Name = "PanelInput"
+        Me.PanelInput.Padding = New System.Windows.Forms.Padding(10)
+        Me.PanelInput.PanelBackStyle = CType(19, ComponentFactory.Krypton.Toolkit.PaletteBackStyle)
+        Me.PanelInput.Size = New System.Drawing.Size(432, 103)
+        Me.PanelInput.TabIndex = 5
+        '
+        'txtPassword
+        '
+        Me.txtPassword.AccessibleName = "Kennwort"
+        Me.txtPassword.AccessibleRole = System.Windows.Forms.AccessibleRole.Text
+        Me.txtPassword.AllowedChars = ""
+        Me.txtPassword.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.txtPassword.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
+        Me.txtPassword.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
+        Me.txtPassword.BackGroundColor = System.Drawing.Color.Empty
+        Me.txtPassword.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.LoeschenDefault
+        Me.txtPassword.ButtonImageUser = Nothing
+        Me.txtPassword.ButtonTabStop = False
+        Me.txtPassword.ButtonToolTip = "Kennwort anzeigen"
+        Me.txtPassword.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
+        Me.txtPassword.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.IgnoreCaseSensitive
+        Me.txtPassword.ContextMenuInt = Nothing
+        Me.txtPassword.DisplayMember = ""
+        Me.txtPassword.DisplayText = ""
+        Me.txtPassword.DropDownWidth = 80
+        Me.txtPassword.EingabeToolTip = ""
+        Me.txtPassword.Einheit = "Label1"
+        Me.txtPassword.EinheitWidth = 30
+        Me.txtPassword.FileDialog_FileFilter = "Alle Dateien|*.*"
+        Me.txtPassword.FileDialog_FilterIndex = 1
+        Me.txtPassword.FileDialog_FolderBrowserDescription = "Bitte wählen Sie ein Verzeichnis aus."
+        Me.txtPassword.FileDialog_ShowNewFolderButton = True
+        Me.txtPassword.ForeColor = System.Drawing.Color.Coral
+        Me.txtPassword.IsButtonEnabled = True
+        Me.txtPassword.IsButtonVisible = True
+        Me.txtPassword.IsCheckForDistinctValues = True
+        Me.txtPassword.IsCheckForListItems = False
+        Me.txtPassword.IsDisableEvents = False
+        Me.txtPassword.IsEinheitVisible = False
+        Me.txtPassword.IsLabelBold = False
+        Me.txtPassword.IsLabelVisible = True
+        Me.txtPassword.IsMultiLine = False
+        Me.txtPassword.IsReadOnly = False
+        Me.txtPassword.IsShowActiveBackColor = False
+        Me.txtPassword.IsShowReadOnlyBackColor = True
+        Me.txtPassword.IsSorted = True
+        Me.txtPassword.IsUseAdjustWidthComboBox = True
+        Me.txtPassword.Label = "Kennwort"
+        Me.txtPassword.LabelWidth = 100
+        Me.txtPassword.Location = New System.Drawing.Point(8, 66)
+        Me.txtPassword.MaxLength = 0
+        Me.txtPassword.MinimumSize = New System.Drawing.Size(0, 21)
+        Me.txtPassword.Name = "txtPassword"
+        Me.txtPassword.OLEDBConnection = Nothing
+        Me.txtPassword.Scrollbars = System.Windows.Forms.ScrollBars.None
+        Me.txtPassword.SelectOnFocus = True
+        Me.txtPassword.SelectSQL = ""
+        Me.txtPassword.Size = New System.Drawing.Size(411, 21)
+        Me.txtPassword.TabIndex = 1
+        Me.txtPassword.TagExt = Nothing
+        Me.txtPassword.TextActiveBackColor = System.Drawing.Color.White
+        Me.txtPassword.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
+        Me.txtPassword.TextBackColor = System.Drawing.Color.White
+        Me.txtPassword.TextBorderColor = Nothing
+        Me.txtPassword.TextColor = System.Drawing.Color.Black
+        Me.txtPassword.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
+        Me.txtPassword.TextReadOnlyColor = System.Drawing.Color.Gray
+        Me.txtPassword.Type = NORNERIO.Standard.Controls.Eingabe.eType.Kennwort
+        Me.txtPassword.Value = ""
+        Me.txtPassword.ValueMember = ""
+        '
+        'txtUserName
+        '
+        Me.txtUserName.AccessibleName = "Benutzername"
+        Me.txtUserName.AccessibleRole = System.Windows.Forms.AccessibleRole.Text
+        Me.txtUserName.AllowedChars = ""
+        Me.txtUserName.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.txtUserName.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
+        Me.txtUserName.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
+        Me.txtUserName.BackGroundColor = System.Drawing.Color.Empty
+        Me.txtUserName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.LoeschenDefault
+        Me.txtUserName.ButtonImageUser = Nothing
+        Me.txtUserName.ButtonTabStop = False
+        Me.txtUserName.ButtonToolTip = ""
+        Me.txtUserName.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
+        Me.txtUserName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.IgnoreCaseSensitive
+        Me.txtUserName.ContextMenuInt = Nothing
+        Me.txtUserName.DisplayMember = ""
+        Me.txtUserName.DisplayText = ""
+        Me.txtUserName.DropDownWidth = 80
+        Me.txtUserName.EingabeToolTip = ""
+        Me.txtUserName.Einheit = "Label1"
+        Me.txtUserName.EinheitWidth = 30
+        Me.txtUserName.FileDialog_FileFilter = "Alle Dateien|*.*"
+        Me.txtUserName.FileDialog_FilterIndex = 1
+        Me.txtUserName.FileDialog_FolderBrowserDescription = "Bitte wählen Sie ein Verzeichnis aus."
+        Me.txtUserName.FileDialog_ShowNewFolderButton = True
+        Me.txtUserName.ForeColor = System.Drawing.Color.Coral
+        Me.txtUserName.IsButtonEnabled = True
+        Me.txtUserName.IsButtonVisible = False
+        Me.txtUserName.IsCheckForDistinctValues = True
+        Me.txtUserName.IsCheckForListItems = False
+        Me.txtUserName.IsDisableEvents = False
+        Me.txtUserName.IsEinheitVisible = False
+        Me.txtUserName.IsLabelBold = False
+        Me.txtUserName.IsLabelVisible = True
+        Me.txtUserName.IsMultiLine = False
+        Me.txtUserName.IsReadOnly = False
+        Me.txtUserName.IsShowActiveBackColor = False
+        Me.txtUserName.IsShowReadOnlyBackColor = True
+        Me.txtUserName.IsSorted = True
+        Me.txtUserName.IsUseAdjustWidthComboBox = True
+        Me.txtUserName.Label = "Benutzername"
+        Me.txtUserName.LabelWidth = 100
+        Me.txtUserName.Location = New System.Drawing.Point(8, 39)
+        Me.txtUserName.MaxLength = 0
+        Me.txtUserName.MinimumSize = New System.Drawing.Size(0, 21)
+        Me.txtUserName.Name = "txtUserName"
+        Me.txtUserName.OLEDBConnection = Nothing
+        Me.txtUserName.Scrollbars = System.Windows.Forms.ScrollBars.None
+        Me.txtUserName.SelectOnFocus = True
+        Me.txtUserName.SelectSQL = ""
+        Me.txtUserName.Size = New System.Drawing.Size(411, 21)
+        Me.txtUserName.TabIndex = 0
+        Me.txtUserName.TagExt = Nothing
+        Me.txtUserName.TextActiveBackColor = System.Drawing.Color.White
+        Me.txtUserName.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
+        Me.txtUserName.TextBackColor = System.Drawing.Color.White
+        Me.txtUserName.TextBorderColor = Nothing
+        Me.txtUserName.TextColor = System.Drawing.Color.Black
+        Me.txtUserName.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
+        Me.txtUserName.TextReadOnlyColor = System.Drawing.Color.Gray
+        Me.txtUserName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtUserName.Value = ""
+        Me.txtUserName.ValueMember = ""
+        '
+        'KryptonHeader
+        '
+        Me.KryptonHeader.Dock = System.Windows.Forms.DockStyle.Top
+        Me.KryptonHeader.HeaderStyle = ComponentFactory.Krypton.Toolkit.HeaderStyle.Secondary
+        Me.KryptonHeader.Location = New System.Drawing.Point(0, 0)
+        Me.KryptonHeader.Name = "KryptonHeader"
+        Me.KryptonHeader.Size = New System.Drawing.Size(432, 22)
+        Me.KryptonHeader.TabIndex = 2
+        Me.KryptonHeader.Values.Description = ""
+        Me.KryptonHeader.Values.Heading = "KryptonHeader"
+        Me.KryptonHeader.Values.Image = Nothing
+        '
+        'lblCaption
+        '
+        Me.lblCaption.Location = New System.Drawing.Point(10, 10)
+        Me.lblCaption.Name = "lblCaption"
+        Me.lblCaption.Size = New System.Drawing.Size(413, 20)
+        Me.lblCaption.TabIndex = 5
+        Me.lblCaption.Values.Text = "Bitte geben Sie Ihre Zugangsdaten für das MultiBaseCS Benutzerkonto an."
+        '
+        'frmLogin
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(432, 163)
+        Me.Controls.Add(Me.PanelInput)
+        Me.Controls.Add(Me.KryptonHeader)
+        Me.Controls.Add(Me.FormFooter)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "frmLogin"
+        Me.ShowIcon = False
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "Benutzerkonto"
+        CType(Me.PanelInput, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.PanelInput.ResumeLayout(False)
+        Me.PanelInput.PerformLayout()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents FormFooter As NORNERIO.Standard.Controls.FormFooter
+    Friend WithEvents PanelInput As ComponentFactory.Krypton.Toolkit.KryptonPanel
+    Friend WithEvents KryptonHeader As ComponentFactory.Krypton.Toolkit.KryptonHeader
+    Friend WithEvents txtUserName As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents txtPassword As NORNERIO.Standard.Controls.Eingabe
+    Friend WithEvents lblCaption As ComponentFactory.Krypton.Toolkit.KryptonLabel
+End Class
+End Namespace

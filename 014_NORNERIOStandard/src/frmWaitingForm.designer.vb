@@ -1,0 +1,92 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmWaitingForm
+    Inherits System.Windows.Forms.Form
+
+    'Das Formular überschreibt den Löschvorgang, um die Komponentenliste zu bereinigen.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Wird vom Windows Form-Designer benötigt.
+    Private components As System.ComponentModel.IContainer
+
+    'Hinweis: Die folgende Prozedur ist für den Windows Form-Designer erforderlich.
+    'Das Bearbeiten ist mit dem Windows Form-Designer möglich.  
+    'Das Bearbeiten mit dem Code-Editor ist nicht möglich.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container
+        Me.ProgressBar = New System.Windows.Forms.ProgressBar
+        Me.lblInfoText = New ComponentFactory.Krypton.Toolkit.KryptonLabel
+        Me.Panel = New System.Windows.Forms.Panel
+        Me.KryptonManager = New ComponentFactory.Krypton.Toolkit.KryptonManager(Me.components)
+        Me.Panel.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'ProgressBar
+        '
+        Me.ProgressBar.Location = New System.Drawing.Point(11, 11)
+        Me.ProgressBar.MarqueeAnimationSpeed = 20
+        Me.ProgressBar.Name = "ProgressBar"
+        Me.ProgressBar.Size = New System.Drawing.Size(397, 23)
+        Me.ProgressBar.Style = System.Windows.Forms.ProgressBarStyle.Marquee
+        Me.ProgressBar.TabIndex = 0
+        '
+        'lblInfoText
+        '
+        Me.lblInfoText.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.lblInfoText.Location = New System.Drawing.Point(326, 40)
+        Me.lblInfoText.Name = "lblInfoText"
+        Me.lblInfoText.Size = New System.Drawing.Size(84, 20)
+        Me.lblInfoText.TabIndex = 1
+        Me.lblInfoText.Values.Text = "Bitte warten..."
+        '
+        'Panel
+        '
+        Me.Panel.Controls.Add(Me.lblInfoText)
+        Me.Panel.Controls.Add(Me.ProgressBar)
+        Me.Panel.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Panel.Location = New System.Drawing.Point(0, 0)
+        Me.Panel.Name = "Panel"
+        Me.Panel.Size = New System.Drawing.Size(421, 75)
+        Me.Panel.TabIndex = 2
+        '
+        'KryptonManager
+        '
+        Me.KryptonManager.GlobalAllowFormChrome = False
+        Me.KryptonManager.GlobalPaletteMode = ComponentFactory.Krypton.Toolkit.PaletteModeManager.Office2007Blue
+        '
+        'frmWaitingForm
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.BackColor = System.Drawing.SystemColors.ControlLightLight
+        Me.ClientSize = New System.Drawing.Size(421, 75)
+        Me.ControlBox = False
+        Me.Controls.Add(Me.Panel)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "frmWaitingForm"
+        Me.ShowIcon = False
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
+        Me.Text = "frmWaitEx"
+        Me.Panel.ResumeLayout(False)
+        Me.Panel.PerformLayout()
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents ProgressBar As System.Windows.Forms.ProgressBar
+    Friend WithEvents lblInfoText As ComponentFactory.Krypton.Toolkit.KryptonLabel
+    Friend WithEvents Panel As System.Windows.Forms.Panel
+    Public WithEvents KryptonManager As ComponentFactory.Krypton.Toolkit.KryptonManager
+
+End Class

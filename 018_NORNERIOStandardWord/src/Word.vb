@@ -1,0 +1,1 @@
+Imports Microsoft.Office.Interop.Word

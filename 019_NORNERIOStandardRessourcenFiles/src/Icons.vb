@@ -1,0 +1,736 @@
+#Region "Imports"
+
+Imports System.ComponentModel
+
+#End Region ' Imports
+
+''' <summary>
+''' Values are set explicitly rather than by position, so members can be reordered without effect.
+''' Changing a number changes the value every consumer receives.
+''' </summary>
+Public Enum eTortendiagrammColor As Integer
+
+#Region "Methods"
+
+	<Description("Schwarz")>
+	Black = 5001
+
+	<Description("Dunkel-Blau")>
+	Dark_Blue = 6001
+
+#End Region ' Methods
+
+End Enum
+
+Public Enum eTortendiagramm As Integer
+
+#Region "Methods"
+
+	''' <summary>
+	''' Each Prozent member maps to its fill percentage as value * 25, so Prozent_75 = 3 gives 75.
+	''' Prozent_00 = 0 is also the default of any unset variable of this type, so an unassigned
+	''' field reads as an empty pie rather than as "keine Angabe".
+	''' </summary>
+	<Description("0% Füllung")>
+	Prozent_00 = 0
+
+	<Description("25% Füllung")>
+	Prozent_25 = 1
+
+	<Description("50% Füllung")>
+	Prozent_50 = 2
+
+	<Description("75% Füllung")>
+	Prozent_75 = 3
+
+	<Description("100% Füllung")>
+	Prozent_100 = 4
+
+	''' <summary>
+	''' Cross breaks the quarter-step pattern of the other members. 5 * 25 would be 125%, so code
+	''' that derives a percentage from the value must test for Cross first.
+	''' </summary>
+	<Description("keine Angabe")>
+	Cross = 5
+
+#End Region ' Methods
+
+End Enum
+
+''' <summary>
+''' Each Description holds the file extension in lower case without a leading dot, matching the
+''' member name. No member has the value 0, so the default value of a variable of this type is not a
+''' named extension.
+''' </summary>
+Public Enum eMimeTypeIcons As Integer
+
+#Region "Methods"
+
+	<Description("jpg")>
+	jpg = 1
+
+	<Description("png")>
+	png = 2
+
+	<Description("tif")>
+	tif = 3
+
+	<Description("gif")>
+	gif = 4
+
+	<Description("bmp")>
+	bmp = 5
+
+	<Description("doc")>
+	doc = 6
+
+	<Description("docx")>
+	docx = 7
+
+	<Description("xls")>
+	xls = 8
+
+	<Description("xlsx")>
+	xlsx = 9
+
+	<Description("zip")>
+	zip = 10
+
+	<Description("pdf")>
+	pdf = 11
+
+	<Description("mdb")>
+	mdb = 12
+
+	<Description("mp3")>
+	mp3 = 13
+
+	<Description("mpg")>
+	mpg = 14
+
+	<Description("pps")>
+	pps = 15
+
+	<Description("ppt")>
+	ppt = 16
+
+	<Description("rar")>
+	rar = 17
+
+	<Description("sql")>
+	sql = 18
+
+	<Description("dbf")>
+	dbf = 19
+
+	<Description("kml")>
+	kml = 20
+
+	<Description("xml")>
+	xml = 21
+
+	''' <summary>
+	''' The value 22 is not assigned, so the numbering jumps from xml = 21 to abr = 23. An Integer
+	''' cast from 22 yields a value with no member name and no Description.
+	''' </summary>
+	<Description("abr")>
+	abr = 23
+
+	<Description("ac3")>
+	ac3 = 24
+
+	<Description("ade")>
+	ade = 25
+
+	<Description("adp")>
+	adp = 26
+
+	<Description("aif")>
+	aif = 27
+
+	<Description("avi")>
+	avi = 28
+
+	<Description("bat")>
+	bat = 29
+
+	<Description("cab")>
+	cab = 30
+
+	<Description("chm")>
+	chm = 31
+
+	<Description("cls")>
+	cls = 32
+
+	<Description("cov")>
+	cov = 33
+
+	<Description("dll")>
+	dll = 34
+
+	<Description("dot")>
+	dot = 35
+
+	<Description("dsn")>
+	dsn = 36
+
+	<Description("dwg")>
+	dwg = 37
+
+	<Description("dxf")>
+	dxf = 38
+
+	<Description("fon")>
+	fon = 39
+
+	<Description("hlp")>
+	hlp = 40
+
+	<Description("htm")>
+	htm = 41
+
+	<Description("html")>
+	html = 42
+
+	<Description("ini")>
+	ini = 43
+
+	<Description("mde")>
+	mde = 44
+
+	<Description("mdl")>
+	mdl = 45
+
+	<Description("mht")>
+	mht = 46
+
+	<Description("mov")>
+	mov = 47
+
+	<Description("mp4")>
+	mp4 = 48
+
+	<Description("msi")>
+	msi = 49
+
+	<Description("mwd")>
+	mwd = 50
+
+	<Description("mxd")>
+	mxd = 51
+
+	<Description("mxt")>
+	mxt = 52
+
+	<Description("nef")>
+	nef = 53
+
+	<Description("pot")>
+	pot = 54
+
+	<Description("psd")>
+	psd = 55
+
+	<Description("pst")>
+	pst = 56
+
+	<Description("reg")>
+	reg = 57
+
+	<Description("rm")>
+	rm = 58
+
+	<Description("sdf")>
+	sdf = 59
+
+	<Description("setup")>
+	setup = 60
+
+	<Description("sid")>
+	sid = 61
+
+	<Description("txt")>
+	txt = 62
+
+	<Description("ttf")>
+	ttf = 63
+
+	<Description("wav")>
+	wav = 64
+
+	<Description("wmf")>
+	wmf = 65
+
+	<Description("xlt")>
+	xlt = 66
+
+	<Description("msg")>
+	msg = 67
+
+#End Region ' Methods
+
+End Enum
+
+''' <summary>
+''' Members carry no Description attribute, so a description lookup finds none and the member name
+''' is the only readable text. All values lie between 3001 and 3428, so they do not overlap
+''' eTortendiagrammColor or eIcons64.
+''' </summary>
+Public Enum eIcons32 As Integer
+
+	Bookmark_blue = 3001
+	Bookmark_blue_delete = 3002
+	Bookmark_blue_down = 3003
+	Bookmark_blue_up = 3004
+	Cubes = 3005
+	View = 3006
+	Cabinet = 3007
+	Cabinet_open = 3008
+	Cabinet_view = 3009
+	Check = 3010
+	Checkbox = 3011
+	Checkbox_unchecked = 3012
+	Data_Information = 3013
+	Data_OK = 3014
+	Data_Scroll = 3015
+	Data_Copy = 3016
+	Data_Replace = 3017
+	Compress = 3018
+	Access = 3019
+	Access_Vorlage = 3020
+	Adobe = 3021
+	BatBase_Auswertung = 3022
+	Excel_Import_BatBase = 3023
+	Excel = 3024
+	Excel_Vorlage = 3025
+	Excel_Export = 3026
+	Deutschland = 3027
+	Diagramm_Saeulen = 3028
+	Euring = 3029
+	Filter = 3030
+	FilterAssistent_1 = 3031
+	FilterAssistent_2 = 3032
+	FilterAssistent_BatBase = 3033
+	FilterDelete_1 = 3034
+	FilterDelete_2 = 3035
+	Help_1 = 3036
+	Information_1 = 3037
+	Lock = 3038
+	MultiBaseCS = 3039
+	Optionen = 3040
+	XML = 3041
+	Zoom_Minus_1 = 3042
+	Zoom_Plus_1 = 3043
+	Zoom_Minus_2 = 3044
+	Zoom_Plus_2 = 3045
+	Diagramm_Torte = 3046
+	Earth = 3047
+	Earth_Location = 3048
+	Earth_Preferences = 3049
+	Earth_View = 3050
+	Trash = 3051
+	GalleryFillColor = 3052
+	GalleryGridlinesWidth = 3053
+	GalleryInkLineWidth = 3054
+	GalleryLineColor = 3055
+	FindDialog = 3056
+	Magic_Wand_1 = 3057
+	Magic_Wand_2 = 3058
+	RowDelete = 3059
+	TeamViewer = 3060
+	Add_Green = 3061
+	Add_Blue = 3062
+	Book_Blue = 3063
+	Bug_Yellow = 3064
+	Bug_Yellow_Information = 3065
+	Edit_1 = 3066
+	Gear_Information = 3067
+	Photo_Landscape = 3068
+	Scroll = 3069
+	Server_To_Client = 3070
+	Shield_Error = 3071
+	Shield_Warning = 3072
+	SQL = 3073
+	SQL_OK = 3074
+	Paragraph = 3075
+	Table_Column_Edit = 3076
+	Table_Row_Edit = 3077
+	Window_Information = 3078
+	Information_2 = 3079
+	Information_3 = 3080
+	Information_4 = 3081
+	Document_Information = 3082
+	Document_Plain = 3083
+	Document_Plain_New = 3084
+	Document_New_2 = 3085
+	Edit_2 = 3086
+	Edit_3 = 3087
+	Cloud = 3088
+	Copy_2 = 3089
+	Data = 3090
+	Export = 3091
+	Fit_To_Size = 3092
+	Folder_2 = 3093
+	Gear = 3094
+	Heart_New = 3095
+	ID_Card = 3096
+	ID_Card_Information = 3097
+	ID_Card_OK = 3098
+	ID_Card_Preferences = 3099
+	ID_Cards = 3100
+	Index = 3101
+	Index_Add = 3102
+	Index_Edit = 3103
+	Index_Refresh = 3104
+	Index_Up = 3105
+	Monitor = 3106
+	Server_Client_Exchange = 3107
+	Table_Column_Preferences = 3108
+	Users = 3109
+	Window_Earth = 3110
+	Index_View = 3111
+	User = 3112
+	Diagramm_Save = 3113
+	Copy_1 = 3114
+	Edit_4 = 3115
+	Document_New_1 = 3116
+	Save = 3117
+	SaveAs = 3118
+	Folder_1 = 3119
+	PinBoard = 3120
+	PropertySheet = 3121
+	Refresh = 3122
+	Undo = 3123
+	Redo = 3124
+	Replace = 3125
+	DrawTable = 3126
+	Table = 3127
+	TableBatBase = 3128
+	Deutschland_dark = 3129
+	Help_2 = 3130
+	Printer = 3131
+	Delete = 3132
+	Cancel = 3133
+	Export_KML = 3134
+	Flash_Yellow = 3135
+	Star_Yellow = 3136
+	Form_Blue = 3137
+	Form_Blue_Edit = 3138
+	BatBase = 3139
+	Teufel = 3140
+	BirdBase = 3141
+	Globe_Blue = 3142
+	Globe_Yellow = 3143
+	BfN = 3144
+	Tree = 3145
+	Warning = 3146
+	Selection_View = 3147
+	Earth_2 = 3148
+	FilterForm = 3149
+	ChooseForm = 3150
+	FilterSQL = 3151
+	''' <summary>
+	''' The value 3152 is not assigned. Casting 3152 to this enum gives a value with no name, and
+	''' Enum.IsDefined returns False for it.
+	''' </summary>
+	Mail = 3153
+	Mail_Information = 3154
+	Folder_Document = 3155
+	Folder_Error = 3156
+	Folder_Information = 3157
+	Folder_OK = 3158
+	Folder_Warning = 3159
+	Data_Into = 3160
+	Document_Into = 3161
+	Import = 3162
+	Import_2 = 3163
+	BatBase_Ring_dunkel = 3164
+	BatBase_Ring_hell = 3165
+	Arrow_Down_Blue = 3166
+	Arrow_Left_Blue = 3167
+	Arrow_Right_Blue = 3168
+	Arrow_Up_Blue = 3169
+	Garbage = 3170
+	Garbage_Empty = 3171
+	Garbage_Error = 3172
+	Garbage_Information = 3173
+	Garbage_Make_Empty = 3174
+	Garbage_OK = 3175
+	Garbage_Warning = 3176
+	User_2 = 3177
+	User_Add = 3178
+	User_Delete = 3179
+	User_Into = 3180
+	User_Monitor = 3181
+	Delete_1 = 3182
+	Logic_AND = 3183
+	Logic_NOT = 3184
+	Logic_OR = 3185
+	Logic_XOR = 3186
+	Pencil = 3187
+	Lock_Add = 3188
+	Lock_Delete = 3189
+	Lock_Error = 3190
+	Lock_Information = 3191
+	Lock_New = 3192
+	Lock_OK = 3193
+	Lock_Open = 3194
+	Lock_Preferences = 3195
+	Lock_Time = 3196
+	Lock_View = 3197
+	Lock_Warning = 3198
+	SavePicture = 3199
+	Nav_Right_Green = 3200
+	Navigate_Beginning = 3201
+	Navigate_End = 3202
+	Navigate_Left = 3203
+	Navigate_Right = 3204
+	Add2 = 3205
+	Document_Zoom_Out = 3206
+	Document_Zoom_In = 3207
+	View_1_1 = 3208
+	Zoom_In = 3209
+	Zoom_Out = 3210
+	Outlook = 3211
+	Finish = 3212
+	Pencil_Polygon = 3213
+	Pencil_Line = 3214
+	Pencil_Points = 3215
+	Pencil_Rect = 3216
+	Certificate = 3217
+	Certificate_Gray = 3218
+	Word = 3219
+	Printer_OK = 3220
+	Bug_Yellow_Next = 3221
+	Shapefile_New = 3222
+	Filterzeile = 3223
+	Filterzeile_Delete = 3224
+	Naturgucker = 3225
+	Webserver = 3226
+	Data_New = 3227
+	FormYellowEdit = 3228
+	FilterShape = 3229
+	Mail_OK = 3230
+	Mail_Alert = 3231
+	Mail_Error = 3232
+	Printer_Error = 3233
+	Data_Cloud = 3234
+	Cloud_Sync = 3235
+	Document_Sync = 3236
+	Ornitho = 3237
+	Close_Box_Red = 3238
+	Shutdown_Box_Red = 3239
+	DNA = 3240
+	Potion_Blue = 3241
+	Potion_Green = 3242
+	Potion_Red = 3243
+	Potion_Yellow = 3244
+	House = 3245
+	Media_Beginning = 3246
+	Media_Eject = 3247
+	Media_End = 3248
+	Media_Fast_forward = 3249
+	Media_Pause = 3250
+	Media_Play = 3251
+	Media_Play_green = 3252
+	Media_Record = 3253
+	Media_Rewind = 3254
+	Media_Step_back = 3255
+	Media_Step_forward = 3256
+	Media_Stop = 3257
+	Media_Stop_red = 3258
+	Box_Software = 3259
+	Counter = 3260
+	Summe = 3261
+	Bullet_Ball_Blue = 3262
+	Table_2 = 3263
+	Karte_PMF = 3264
+	Karte_PMF_Database = 3265
+	Karte_PMF_Filter = 3266
+	Bing_Maps = 3267
+	Here_Maps = 3268
+	Note_Add = 3269
+	Add_Blue_2019 = 3270
+	Certificate_Warning = 3271
+	LicenseKey = 3272
+	GoogleMarkerGreen = 3273
+	PaintBrush = 3274
+	Table_Width = 3275
+	Edit_1_Achtung = 3276
+	FloppyDisk_Blue = 3277
+	Gears = 3278
+	Otter = 3279
+	Map_Cursor = 3280
+	Font_Increase = 3281
+	Font_Decrease = 3282
+	GoogleMarkerRed = 3283
+	Document_Check = 3284
+	Document_OK = 3285
+	List_Bullets = 3286
+	List_Numbers = 3287
+	Ball_Glass_Blue = 3288
+	Ball_Glass_Green = 3289
+	Ball_Glass_Yellow = 3290
+	Ball_Glass_Grey = 3291
+	Ball_Glass_Red = 3292
+	Data_Home = 3293
+	Data_Certificate = 3294
+	Data_Edit = 3295
+	Biberrevier_benutzte_Sasse = 3296
+	''' <summary>
+	''' These six members are declared in descending value order, from 3302 down to 3297. Only the
+	''' explicit value counts, so new members go after the highest value in use, not after the last
+	''' line.
+	''' </summary>
+	Biberrevier_einfache_Erdröhre_oder_Erdbau_ohne_Reisigabdeckung_besetzt = 3302
+	Biberrevier_einfache_Erdröhre_oder_Erdbau_ohne_Reisigabdeckung_unbesetzt = 3301
+	Biberrevier_mit_Reisig_abgedeckter_Erdbau_besetzt = 3300
+	Biberrevier_mit_Reisig_abgedeckter_Erdbau_unbesetzt = 3299
+	Biberrevier_frei_im_Wasser_stehende_Burg_besetzt = 3298
+	Biberrevier_frei_im_Wasser_stehende_Burg_unbesetzt = 3297
+	Biberrevier_Fraßplatz_am_Ufer = 3303
+	Biberrevier_Schnittplatz_gefällter_Gehölze = 3304
+	Biberrevier_Markierungsstelle = 3305
+	Biberrevier_Biberdamm = 3306
+	FontDialog = 3307
+	Table_Import = 3308
+	Table_Import_2 = 3309
+	Data_Warning = 3310
+	Certificate_Add = 3311
+	Certificate_Broken = 3312
+	Certificate_Delete = 3313
+	Certificate_Edit = 3314
+	Certificate_Error = 3315
+	Certificate_Information = 3316
+	Certificate_New = 3317
+	Certificate_OK = 3318
+	Certificate_Preferences = 3319
+	Certificate_Refresh = 3320
+	Certificate_View = 3321
+	Server_Client = 3322
+	Server_Client2 = 3323
+	Server_Edit = 3324
+	Server_Network = 3325
+	Server_OK = 3326
+	Fish = 3327
+	AddressBook_Gray = 3328
+	AddressBook_Gray_Add = 3329
+	AddressBook_Gray_Edit = 3330
+	AddressBook_Gray_Search = 3331
+	Add_Blue_2019_Error = 3332
+	Add_Blue_2019_Forbidden = 3333
+	LocationPin = 3334
+	PinBlue = 3335
+	PinOrange = 3336
+	PinRed = 3337
+	Document_Plain_Edit = 3338
+	DataBase_Oracle = 3339
+	DataBase_PostGreSQL = 3340
+	DataBase_SQLServer = 3341
+	Brush = 3342
+	Brush_2 = 3343
+	DataTransfer = 3344
+	''' <summary>
+	''' Each BL member is followed by a _Gray variant at the next value, for example BL_20001 = 3345
+	''' and BL_20001_Gray = 3346. In this block the coloured form always has the odd value and the
+	''' _Gray form the even one.
+	''' </summary>
+	BL_20001 = 3345
+	BL_20001_Gray = 3346
+	BL_20002 = 3347
+	BL_20002_Gray = 3348
+	BL_20003 = 3349
+	BL_20003_Gray = 3350
+	BL_20004 = 3351
+	BL_20004_Gray = 3352
+	BL_20005 = 3353
+	BL_20005_Gray = 3354
+	BL_20006 = 3355
+	BL_20006_Gray = 3356
+	BL_20007 = 3357
+	BL_20007_Gray = 3358
+	BL_20008 = 3359
+	BL_20008_Gray = 3360
+	BL_20009 = 3361
+	BL_20009_Gray = 3362
+	BL_20010 = 3363
+	BL_20010_Gray = 3364
+	BL_20011 = 3365
+	BL_20011_Gray = 3366
+	BL_20012 = 3367
+	BL_20012_Gray = 3368
+	BL_20013 = 3369
+	BL_20013_Gray = 3370
+	BL_20014 = 3371
+	BL_20014_Gray = 3372
+	BL_20015 = 3373
+	BL_20015_Gray = 3374
+	BL_20016 = 3375
+	BL_20016_Gray = 3376
+	BL_20017 = 3377
+	BL_20017_Gray = 3378
+	Error_Scroll = 3379
+	Error_Window = 3380
+	Layer = 3381
+	Layer2 = 3382
+	Logo_KBS = 3383
+	Karte_3 = 3384
+	SpatialQuery_Delete = 3385
+	SpatialQuery_Edit = 3386
+	SpatialQuery_World = 3387
+	SpatialQuery_Paste = 3388
+	Biberrevier_Bau_unbesetzt = 3389
+	Biberrevier_Bau_besetzt = 3390
+	Bug2 = 3391
+	Cochlea = 3392
+	Flower_White = 3393
+	Mosquito = 3394
+	Mushroom = 3395
+	Plant = 3396
+	Soil = 3397
+	Spider2 = 3398
+	Tree2 = 3399
+	Worm = 3400
+	Eye = 3401
+	MasterData_MultiBaseCS = 3402
+	MasterData_Online = 3403
+	DataBase_LocalDB = 3404
+	Artenfinder = 3405
+	MultiBaseCS_Add = 3406
+	Table_View = 3407
+	GeoPackage_1 = 3408
+	GeoPackage_2 = 3409
+	QGis = 3410
+	FilterAssistent_BirdBase = 3411
+	Pin_Blue = 3412
+	Pin_Green = 3413
+	Pin_Red = 3414
+	Batlas = 3415
+	Light_On = 3416
+	Light_Off = 3417
+	Natura2000 = 3418
+	Verschieben_2 = 3419
+	Ruler = 3420
+	MediaFile = 3421
+	Mail_3 = 3422
+	PDF = 3423
+	DarwinCore = 3424
+	RustDesk = 3425
+	Gear_New = 3426
+	SQLite = 3427
+	BfN_2 = 3428
+
+End Enum
+
+''' <summary>
+''' Values start at 8001, apart from the eIcons32 range, so an Integer alone shows which of the two
+''' icon enums it belongs to. No member carries a Description.
+''' </summary>
+Public Enum eIcons64 As Integer
+
+	document_view = 8001
+	printer = 8002
+	garbage_warning = 8003
+
+End Enum

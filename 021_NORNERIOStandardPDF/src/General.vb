@@ -1,0 +1,43 @@
+Public Class General
+    Public Function PDFPages(ByVal sFileName As String) As Integer
+        Try
+            If System.IO.File.Exists(sFileName) Then
+                Dim oFile As New System.IO.FileInfo(sFileName)
+                ' The comparison is case-sensitive, so ".PDF" files return -1.
+                If oFile.Extension = ".pdf" Then
+                    Dim oInput As New System.IO.StreamReader(sFileName)
+                    While oInput.EndOfStream = False
+                        Dim sLine As String = oInput.ReadLine()
+                        If sLine.Contains("/Count") Then
+                            Dim iIndex As Integer = sLine.IndexOf("/Count")
+                            Dim iEnd As Integer = sLine.IndexOf("/", iIndex + 1)
+                            Dim sCount As String
+                            If iEnd > -1 Then
+                                ' Offset 7 skips "/Count" and one separator, so "/Count 12/Kids"
+                                ' yields "12"; a line too short for the offset throws and returns
+                                ' -1.
+                                sCount = sLine.Substring(iIndex + 7, iEnd - iIndex - 7)
+                            Else
+                                sCount = sLine.Substring(iIndex + 7)
+                            End If
+                            ' A non-numeric count keeps the scan going; the first numeric one is
+                            ' returned.
+                            If IsNumeric(sCount) Then
+                                oInput.Close()
+                                Return CInt(sCount)
+                            End If
+                        End If
+                    End While
+                    oInput.Close()
+                    Return -1
+                Else
+                    Return -1
+                End If
+            Else
+                Return -1
+            End If
+        Catch ex As Exception
+            Return -1
+        End Try
+    End Function
+End Class

@@ -1,0 +1,54 @@
+Partial Class Map_Control
+    Inherits System.Windows.Forms.UserControl
+
+    Friend WithEvents Map As DotSpatial.Controls.Map
+    Friend WithEvents StatusStrip As System.Windows.Forms.StatusStrip
+    Friend WithEvents stlStatus As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents SplitterDataTable As ComponentFactory.Krypton.Toolkit.KryptonSplitContainer
+    Friend WithEvents GridGroupingControl As Syncfusion.Windows.Forms.Grid.Grouping.GridGroupingControl
+    Friend WithEvents Map_DataTable As Map_DataTable
+    Friend WithEvents ToolStrip As System.Windows.Forms.ToolStrip
+    Friend WithEvents cmdAddFile As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdAddWebTileServer As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cmdPan As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdZoomIn As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdZoomOut As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdZoomAll As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cmdIdentify As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cmdSelectFeatures As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Map_Identify As Map_Identify
+    Friend WithEvents cmdOpenProject As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdSaveProject As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripDevelopment As System.Windows.Forms.ToolStrip
+    Friend WithEvents devCreateShapeFile As System.Windows.Forms.ToolStripButton
+    Friend WithEvents devStartDigitalisierung As System.Windows.Forms.ToolStripButton
+    Friend WithEvents stlProjection As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents stlCoords As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents devMeasureLine As System.Windows.Forms.ToolStripButton
+    Friend WithEvents devMeasurePolygon As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Map_Measure As Map_Measure
+    Friend WithEvents devCutFeatures As System.Windows.Forms.ToolStripButton
+    Friend WithEvents stlEmpty As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents stlProgress As System.Windows.Forms.ToolStripProgressBar
+    Friend WithEvents devAddCategories As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Legend As DotSpatial.Controls.Legend
+    Friend WithEvents SpatialHeaderControl As DotSpatial.Controls.SpatialHeaderControl
+    Friend WithEvents TabControlLegende As System.Windows.Forms.TabControl
+    Friend WithEvents TabPageLegende As System.Windows.Forms.TabPage
+    Friend WithEvents SpatialDockManager As DotSpatial.Controls.SpatialDockManager
+    Friend WithEvents SpatialStatusStrip As DotSpatial.Controls.SpatialStatusStrip
+    Friend WithEvents AppManager As DotSpatial.Controls.AppManager
+    Friend WithEvents panMain As ComponentFactory.Krypton.Toolkit.KryptonPanel
+    Friend WithEvents SplitterIdentify As ComponentFactory.Krypton.Toolkit.KryptonSplitContainer
+    Friend WithEvents SplitterLegende As ComponentFactory.Krypton.Toolkit.KryptonSplitContainer
+    Friend WithEvents TabPageTools As System.Windows.Forms.TabPage
+    Friend WithEvents MenuStrip As System.Windows.Forms.MenuStrip
+    Friend WithEvents SpatialToolStripPanel As DotSpatial.Controls.SpatialToolStripPanel
+    Friend WithEvents SpatialToolStrip As DotSpatial.Controls.SpatialToolStrip
+    Friend WithEvents cmdAddMagicMaps As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+End Class
