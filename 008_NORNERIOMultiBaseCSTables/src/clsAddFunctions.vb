@@ -114,7 +114,7 @@ Public Class clsFunctions
         ' On SQL Server "dbo." replaces any schema, including one passed by the caller.
         ' CreateField and CreateIndex do not do this.
         Select Case oAccess.DBMS(oCnn)
-            Case BaseClasses.Enums.eDBMS.SqlServer
+            Case BaseClasses.Enums.eDBMS.eSQLServer
                 Schema = "dbo."
         End Select
 
@@ -129,7 +129,7 @@ Public Class clsFunctions
             Select Case oField.FieldSQLType.Trim.ToUpper
                 Case "GEOMETRY".ToUpper
                     Select Case oAccess.DBMS(oCnn)
-                        Case BaseClasses.Enums.eDBMS.SqlServer, BaseClasses.Enums.eDBMS.Oracle
+                        Case BaseClasses.Enums.eDBMS.eSQLServer, BaseClasses.Enums.eDBMS.eOracle
                         Case Else
                             Continue For
                     End Select
@@ -137,7 +137,7 @@ Public Class clsFunctions
 
             Select Case oAccess.DBMS(oCnn)
                 ' Only Access wraps the column name in brackets.
-                Case BaseClasses.Enums.eDBMS.Access
+                Case BaseClasses.Enums.eDBMS.eAccess
                     oSB.Append("[" & oField.FieldName & "]" & " " & oAccess.GetSQLDataType(oField.DataType, oAccess.DBMS(oCnn), oField.FieldSQLType, oField.FieldLength, oField.IsUnicodeField, oField.Decimal_Length, oField.Decimal_Precision, oField.Oracle_MemoAsCLOB) & " ")
                 Case Else
                     oSB.Append(oField.FieldName & " " & oAccess.GetSQLDataType(oField.DataType, oAccess.DBMS(oCnn), oField.FieldSQLType, oField.FieldLength, oField.IsUnicodeField, oField.Decimal_Length, oField.Decimal_Precision, oField.Oracle_MemoAsCLOB) & " ")
@@ -147,7 +147,7 @@ Public Class clsFunctions
             ' SYSDATE on Oracle and to NOW() on MySQL and Access, and it is passed unchanged
             ' elsewhere. A Boolean without an explicit default always gets DEFAULT 0.
             Select Case oAccess.DBMS(oCnn)
-                Case BaseClasses.Enums.eDBMS.Oracle
+                Case BaseClasses.Enums.eDBMS.eOracle
                     If oField.DefaultValue.Trim() <> "" Then
                         sDefaultString = oField.DefaultValue
                         If sDefaultString.Trim.ToUpper = "GETDATE()" Then sDefaultString = "SYSDATE"
@@ -160,7 +160,7 @@ Public Class clsFunctions
                     Else
                         oSB.Append("NOT NULL")
                     End If
-                Case BaseClasses.Enums.eDBMS.MySQL
+                Case BaseClasses.Enums.eDBMS.eMySQL
                     If oField.DefaultValue.Trim() <> "" Then
                         sDefaultString = oField.DefaultValue
                         If sDefaultString.Trim.ToUpper = "GETDATE()" Then sDefaultString = "NOW()"
@@ -176,7 +176,7 @@ Public Class clsFunctions
 
                 ' On Access a Boolean column is always NOT NULL, whatever AllowNull says. Here the
                 ' nullability comes before DEFAULT, while the other branches append it after.
-                Case BaseClasses.Enums.eDBMS.Access
+                Case BaseClasses.Enums.eDBMS.eAccess
                     If oField.AllowNull AndAlso oField.DataType.FullName.ToLower <> "system.boolean" Then
                         oSB.Append(" NULL")
                     Else
@@ -191,7 +191,7 @@ Public Class clsFunctions
                     End If
                 Case Else
                     If oField.DefaultValue.Trim() <> "" Then
-                        oSB.Append(" DEFAULT(" & oField.DefaultValue & ")")
+                        oSB.Append(" DEFAULT(" & If(oAccess.DBMS(oCnn) = BaseClasses.Enums.eDBMS.ePostGreSQL AndAlso oField.DefaultValue.ToUpper = "GETDATE()", "NOW()", oField.DefaultValue) & ")")
                     Else
                         If oField.DataType.FullName.ToLower = "system.boolean" Then oSB.Append(" DEFAULT(0)")
                     End If
@@ -242,7 +242,7 @@ Public Class clsFunctions
         Select Case oField.FieldSQLType
             Case "GEOMETRY"
                 Select Case oAccess.DBMS(oCnn)
-                    Case BaseClasses.Enums.eDBMS.SqlServer, BaseClasses.Enums.eDBMS.Oracle
+                    Case BaseClasses.Enums.eDBMS.eSQLServer, BaseClasses.Enums.eDBMS.eOracle
                     Case Else
                         Return True
                 End Select
@@ -255,7 +255,7 @@ Public Class clsFunctions
         oSB.Append(oAccess.GetSQLDataType(oField.DataType, oAccess.DBMS(oCnn), oField.FieldSQLType, oField.FieldLength, oField.IsUnicodeField, oField.Decimal_Length, oField.Decimal_Precision, oField.Oracle_MemoAsCLOB) & " ")
 
         Select Case oAccess.DBMS(oCnn)
-            Case BaseClasses.Enums.eDBMS.Access
+            Case BaseClasses.Enums.eDBMS.eAccess
                 sDefaultString = oField.DefaultValue
                 If sDefaultString.Trim.ToUpper = "GETDATE()" Then sDefaultString = "NOW ()"
                 If oField.DefaultValue.Trim() <> "" Then
@@ -265,7 +265,7 @@ Public Class clsFunctions
                 End If
             Case Else
                 If oField.DefaultValue.Trim <> "" Then
-                    oSB.Append(" DEFAULT(" & oField.DefaultValue & ")")
+                    oSB.Append(" DEFAULT(" & If(oAccess.DBMS(oCnn) = BaseClasses.Enums.eDBMS.ePostGreSQL AndAlso oField.DefaultValue.ToUpper = "GETDATE()", "NOW()", oField.DefaultValue) & ")")
                 Else
                     If oField.DataType.FullName.ToLower = "system.boolean" Then oSB.Append(" DEFAULT(0)")
                 End If
@@ -296,7 +296,7 @@ Public Class clsFunctions
         If oField.FieldSQLType.Trim().ToLower = "GEOMETRY".ToLower Then bIsSpatialIndex = True
         If bIsSpatialIndex Then
             Select Case oAccess.DBMS(oCnn)
-                Case BaseClasses.Enums.eDBMS.SqlServer, BaseClasses.Enums.eDBMS.Oracle
+                Case BaseClasses.Enums.eDBMS.eSQLServer, BaseClasses.Enums.eDBMS.eOracle
                 Case Else
                     Return True
             End Select
@@ -323,7 +323,7 @@ Public Class clsFunctions
         End If
         ' Only SQL Server uses the SPATIAL keyword. Oracle instead marks the index type after the
         ' column list.
-        If bIsSpatialIndex And oAccess.DBMS(oCnn) = BaseClasses.Enums.eDBMS.SqlServer Then
+        If bIsSpatialIndex And oAccess.DBMS(oCnn) = BaseClasses.Enums.eDBMS.eSQLServer Then
             oSB.Append("SPATIAL  ")
         End If
 
@@ -332,7 +332,7 @@ Public Class clsFunctions
         oSB.Append("ON ")
         oSB.Append(Schema & oTable.TableName & " ")
         Select Case oAccess.DBMS(oCnn)
-            Case BaseClasses.Enums.eDBMS.Oracle
+            Case BaseClasses.Enums.eDBMS.eOracle
                 If bIsSpatialIndex Then
                     oSB.Append("(" & oField.FieldName & ") INDEXTYPE IS MDSYS.SPATIAL_INDEX")
                 ElseIf bIsNumericIndex Then

@@ -4,7 +4,7 @@ Namespace NORNERIO.MultiBaseCS.Tables
 ''' inside the index parentheses. TableVersion can only be set through the constructor.
 ''' </summary>
 Public Class clsMultiIndex
-    Public Property DBMS As NORNERIO.Standard.BaseClasses.Enums.eDBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.Any
+    Public Property DBMS As NORNERIO.Standard.BaseClasses.Enums.eDBMS = DBMSTables.Any
     Public Property Name As String = ""
     Public Property TableName As String = ""
     Public Property MultiIndexSQL As String = ""
@@ -17,7 +17,7 @@ Public Class clsMultiIndex
         End Get
     End Property
 
-    Public Sub New(ByVal TableVersion As Integer, ByVal Name As String, ByVal TableName As String, ByVal MultiIndexSQL As String, Optional ByVal DBMS As NORNERIO.Standard.BaseClasses.Enums.eDBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.Any)
+    Public Sub New(ByVal TableVersion As Integer, ByVal Name As String, ByVal TableName As String, ByVal MultiIndexSQL As String, Optional ByVal DBMS As NORNERIO.Standard.BaseClasses.Enums.eDBMS = DBMSTables.Any)
         _TableVersion = TableVersion
         Me.Name = Name
         Me.TableName = TableName
@@ -42,7 +42,7 @@ Public Class clsMultiIndexes
 
 
         ' This is the only entry that sets IsDeleteIndexOnCheck.
-        _MultiIndexes.Add(New clsMultiIndex(206, "Index_Ringnummer_Flag_Beringung", "tblDaten", "Ringnummer ASC, Flag_Beringung DESC", NORNERIO.Standard.BaseClasses.Enums.eDBMS.Any) With {.IsDeleteIndexOnCheck = True})
+        _MultiIndexes.Add(New clsMultiIndex(206, "Index_Ringnummer_Flag_Beringung", "tblDaten", "Ringnummer ASC, Flag_Beringung DESC", DBMSTables.Any) With {.IsDeleteIndexOnCheck = True})
         _MultiIndexes.Add(New clsMultiIndex(206, "Index_ID_Daten_GUID_Group", "tblDaten", "ID_Daten ASC, GUID_Group ASC"))
         _MultiIndexes.Add(New clsMultiIndex(206, "Index_ID_Daten_GUID_Group_AddIn", "tblDaten", "ID_Daten ASC, GUID_Group ASC, ID_AddIn ASC"))
         _MultiIndexes.Add(New clsMultiIndex(206, "Index_GUID_Ort_ID_Zusatzinfo", "tblGeometrieDetails", "ID_Zusatzinfo ASC, GUID_Ort ASC"))
@@ -59,33 +59,33 @@ Public Class clsMultiIndexes
         ' The ring number text index is listed separately per DBMS with different table versions:
         ' 206/250 for SQL Server, 301 for Oracle and 318 for MySQL. Oracle entries use distinct
         ' names per table, while SQL Server and MySQL reuse Index_RingnummerText on two tables.
-        _MultiIndexes.Add(New clsMultiIndex(206, "Index_RingnummerText", "tblDaten", "Zentrale ASC, Ringserie ASC, Ringnummer ASC", NORNERIO.Standard.BaseClasses.Enums.eDBMS.SqlServer))
-        _MultiIndexes.Add(New clsMultiIndex(250, "Index_RingnummerText", "tblRingnummerAlias", "Zentrale ASC, Ringserie ASC, Ringnummer ASC", NORNERIO.Standard.BaseClasses.Enums.eDBMS.SqlServer))
-        _MultiIndexes.Add(New clsMultiIndex(250, "Index_RingnummerAliasText", "tblRingnummerAlias", "Alias_Zentrale ASC, Alias_Ringserie ASC, Alias_Ringnummer ASC", NORNERIO.Standard.BaseClasses.Enums.eDBMS.SqlServer))
+        _MultiIndexes.Add(New clsMultiIndex(206, "Index_RingnummerText", "tblDaten", "Zentrale ASC, Ringserie ASC, Ringnummer ASC", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer))
+        _MultiIndexes.Add(New clsMultiIndex(250, "Index_RingnummerText", "tblRingnummerAlias", "Zentrale ASC, Ringserie ASC, Ringnummer ASC", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer))
+        _MultiIndexes.Add(New clsMultiIndex(250, "Index_RingnummerAliasText", "tblRingnummerAlias", "Alias_Zentrale ASC, Alias_Ringserie ASC, Alias_Ringnummer ASC", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer))
 
-        _MultiIndexes.Add(New clsMultiIndex(301, "Index_Daten_RingnummerText", "tblDaten", "Zentrale ASC, Ringserie ASC, Ringnummer ASC", NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle))
-        _MultiIndexes.Add(New clsMultiIndex(301, "Index_Alias_RingnummerText", "tblRingnummerAlias", "Zentrale ASC, Ringserie ASC, Ringnummer ASC", NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle))
-        _MultiIndexes.Add(New clsMultiIndex(301, "Index_Alias_RingnummerAliasText", "tblRingnummerAlias", "Alias_Zentrale ASC, Alias_Ringserie ASC, Alias_Ringnummer ASC", NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle))
+        _MultiIndexes.Add(New clsMultiIndex(301, "Index_Daten_RingnummerText", "tblDaten", "Zentrale ASC, Ringserie ASC, Ringnummer ASC", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle))
+        _MultiIndexes.Add(New clsMultiIndex(301, "Index_Alias_RingnummerText", "tblRingnummerAlias", "Zentrale ASC, Ringserie ASC, Ringnummer ASC", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle))
+        _MultiIndexes.Add(New clsMultiIndex(301, "Index_Alias_RingnummerAliasText", "tblRingnummerAlias", "Alias_Zentrale ASC, Alias_Ringserie ASC, Alias_Ringnummer ASC", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle))
 
-        _MultiIndexes.Add(New clsMultiIndex(318, "Index_RingnummerText", "tblDaten", "Zentrale ASC, Ringserie ASC, Ringnummer ASC", NORNERIO.Standard.BaseClasses.Enums.eDBMS.MySQL))
-        _MultiIndexes.Add(New clsMultiIndex(318, "Index_RingnummerText", "tblRingnummerAlias", "Zentrale ASC, Ringserie ASC, Ringnummer ASC", NORNERIO.Standard.BaseClasses.Enums.eDBMS.MySQL))
-        _MultiIndexes.Add(New clsMultiIndex(318, "Index_RingnummerAliasText", "tblRingnummerAlias", "Alias_Zentrale ASC, Alias_Ringserie ASC, Alias_Ringnummer ASC", NORNERIO.Standard.BaseClasses.Enums.eDBMS.MySQL))
+        _MultiIndexes.Add(New clsMultiIndex(318, "Index_RingnummerText", "tblDaten", "Zentrale ASC, Ringserie ASC, Ringnummer ASC", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eMySQL))
+        _MultiIndexes.Add(New clsMultiIndex(318, "Index_RingnummerText", "tblRingnummerAlias", "Zentrale ASC, Ringserie ASC, Ringnummer ASC", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eMySQL))
+        _MultiIndexes.Add(New clsMultiIndex(318, "Index_RingnummerAliasText", "tblRingnummerAlias", "Alias_Zentrale ASC, Alias_Ringserie ASC, Alias_Ringnummer ASC", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eMySQL))
 
-        _MultiIndexes.Add(New clsMultiIndex(400, "Index_DatenAnzahl_Typ", "tblDatenAnzahl", "GUID_Daten ASC, ID_AnzahlTyp ASC", NORNERIO.Standard.BaseClasses.Enums.eDBMS.Any))
+        _MultiIndexes.Add(New clsMultiIndex(400, "Index_DatenAnzahl_Typ", "tblDatenAnzahl", "GUID_Daten ASC, ID_AnzahlTyp ASC", DBMSTables.Any))
 
 
         ' Index_Error is listed at versions 310 and 337 and only for non-cloud databases.
         If Not IsCloudDB Then
-            _MultiIndexes.Add(New clsMultiIndex(310, "Index_Error", "tblErrorLog", "AppVersion ASC, ErrDescription ASC, ErrSource ASC, Procedur ASC", NORNERIO.Standard.BaseClasses.Enums.eDBMS.Any))
-            _MultiIndexes.Add(New clsMultiIndex(337, "Index_Error", "tblErrorLog", "AppVersion ASC, ErrDescription ASC, ErrSource ASC, Procedur ASC", NORNERIO.Standard.BaseClasses.Enums.eDBMS.Any))
+            _MultiIndexes.Add(New clsMultiIndex(310, "Index_Error", "tblErrorLog", "AppVersion ASC, ErrDescription ASC, ErrSource ASC, Procedur ASC", DBMSTables.Any))
+            _MultiIndexes.Add(New clsMultiIndex(337, "Index_Error", "tblErrorLog", "AppVersion ASC, ErrDescription ASC, ErrSource ASC, Procedur ASC", DBMSTables.Any))
         End If
 
         'Cloud
         If IsCloudDB Then
             ' These three tblDaten indexes exist only in the cloud list.
-            _MultiIndexes.Add(New clsMultiIndex(400, "Idx_Date_Changed_ID_Cloud", "tblDaten", "ID_Cloud ASC, Date_Changed ASC", NORNERIO.Standard.BaseClasses.Enums.eDBMS.Any))
-            _MultiIndexes.Add(New clsMultiIndex(400, "Idx_Date_Service_ID_Cloud", "tblDaten", "ID_Cloud ASC, Date_Service ASC", NORNERIO.Standard.BaseClasses.Enums.eDBMS.Any))
-            _MultiIndexes.Add(New clsMultiIndex(400, "Idx_ID_Cloud_Flag_Deleted_Flag_Trash", "tblDaten", "ID_Cloud ASC, Flag_Deleted ASC, Flag_Trash ASC", NORNERIO.Standard.BaseClasses.Enums.eDBMS.Any))
+            _MultiIndexes.Add(New clsMultiIndex(400, "Idx_Date_Changed_ID_Cloud", "tblDaten", "ID_Cloud ASC, Date_Changed ASC", DBMSTables.Any))
+            _MultiIndexes.Add(New clsMultiIndex(400, "Idx_Date_Service_ID_Cloud", "tblDaten", "ID_Cloud ASC, Date_Service ASC", DBMSTables.Any))
+            _MultiIndexes.Add(New clsMultiIndex(400, "Idx_ID_Cloud_Flag_Deleted_Flag_Trash", "tblDaten", "ID_Cloud ASC, Flag_Deleted ASC, Flag_Trash ASC", DBMSTables.Any))
         End If
     End Sub
 

@@ -4,7 +4,7 @@ Namespace NORNERIO.MultiBaseCS.Tables
 ''' </summary>
 Public Class clsSQLStatement
 
-    Public Property DBMS As NORNERIO.Standard.BaseClasses.Enums.eDBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.Any
+    Public Property DBMS As NORNERIO.Standard.BaseClasses.Enums.eDBMS = DBMSTables.Any
     Public Property SQLStatement As String = ""
 
     Public Property TableName As String = ""
@@ -36,12 +36,12 @@ Public Class clsSQLStatement
     ''' <summary>
     ''' This overload leaves TableName empty.
     ''' </summary>
-    Public Sub New(ByVal TableVersion As Integer, ByVal SQLStatement As String, Optional ByVal DBMS As NORNERIO.Standard.BaseClasses.Enums.eDBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.Any)
+    Public Sub New(ByVal TableVersion As Integer, ByVal SQLStatement As String, Optional ByVal DBMS As NORNERIO.Standard.BaseClasses.Enums.eDBMS = DBMSTables.Any)
         _TableVersion = TableVersion
         Me.SQLStatement = SQLStatement
         Me.DBMS = DBMS
     End Sub
-    Public Sub New(ByVal TableVersion As Integer, ByVal SQLStatement As String, ByVal TableName As String, Optional ByVal DBMS As NORNERIO.Standard.BaseClasses.Enums.eDBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.Any)
+    Public Sub New(ByVal TableVersion As Integer, ByVal SQLStatement As String, ByVal TableName As String, Optional ByVal DBMS As NORNERIO.Standard.BaseClasses.Enums.eDBMS = DBMSTables.Any)
         _TableVersion = TableVersion
         Me.SQLStatement = SQLStatement
         Me.TableName = TableName

@@ -2007,10 +2007,10 @@ Public Class clsTable
             Dim CaptionRight As String = "'"
 
             Select Case oDBMS
-                Case Enums.eDBMS.MSSQLServer, Enums.eDBMS.azureSQL
+                Case Enums.eDBMS.eSQLServer, DBMSTables.azureSQL
                     CaptionLeft = "["
                     CaptionRight = "]"
-                Case Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+                Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
                     CaptionLeft = Chr(34)
                     CaptionRight = Chr(34)
             End Select
@@ -2032,25 +2032,25 @@ Public Class clsTable
 
             For n As Int32 = 0 To Fields.Count - 1
                 ' With OnlySQLFields False, every field is listed whatever its SQLField value.
-                If OnlySQLFields And Fields.Item(n).SQLField = False Then Continue For
+                If OnlySQLFields And Fields(n).SQLField = False Then Continue For
 
                 If ExcludeFieldNames IsNot Nothing Then
                     ' List.Contains compares strings exactly and case-sensitively, so an exclusion
                     ' must match the FieldName spelling. Passing Nothing excludes nothing.
-                    If ExcludeFieldNames.Contains(Fields.Item(n).FieldName) Then Continue For
+                    If ExcludeFieldNames.Contains(Fields(n).FieldName) Then Continue For
                 End If
 
                 Dim sqlFieldName As String = Schema & Me.TableName & "." & Fields(n).FieldName
 
                 Select Case oDBMS
-                    Case Enums.eDBMS.azureSQL
+                    Case DBMSTables.azureSQL
                         ' On Azure SQL only, a string field with FieldLength 0 (the same test
                         ' MemoFields uses) is cast to NVARCHAR(4000). Values longer than 4000
                         ' characters come back cut to that length. The alias stays the plain field
                         ' name or caption, so callers see the same column name as on other DBMS.
                         ' Example: "CAST (dbo.tblDaten.M AS NVARCHAR(4000)) AS [M]" for a memo
                         ' field M.
-                        If Fields.Item(n).DataType = GetType(String) And Fields.Item(n).FieldLength = 0 Then
+                        If Fields(n).DataType = GetType(String) And Fields(n).FieldLength = 0 Then
                             sqlFieldName = "CAST (" & Schema & Me.TableName & "." & Fields(n).FieldName & " AS NVARCHAR(4000))"
                         End If
                 End Select

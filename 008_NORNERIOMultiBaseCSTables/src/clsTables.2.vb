@@ -157,14 +157,14 @@ Public Class clsTrigger
     Public Property Name As String = ""
     Public Property TableName As String = ""
     Public Property SQLStatement As String = ""
-    Public Property DBMS As eDBMS = eDBMS.None
+    Public Property DBMS As eDBMS = eDBMS.eUnbekannt
     Public Property IsDeleteTriggerOnCheck As Boolean = False
 
     Public ReadOnly Property TableVersion As Integer = 0
 
     ''' <summary>
     ''' The read-only TableVersion is set through its backing field _TableVersion. An omitted DBMS
-    ''' arrives as the enum's zero value and replaces the eDBMS.None initializer.
+    ''' arrives as the enum's zero value and replaces the eDBMS.eUnbekannt initializer.
     ''' IsDeleteTriggerOnCheck is not set here and stays False.
     ''' </summary>
     Public Sub New(TableVersion As Integer, ByVal Name As String, ByVal TableName As String, ByVal SQLStatement As String, Optional DBMS As eDBMS = Nothing)
@@ -181,7 +181,7 @@ End Class
 
 Public Class clsTriggerProcedure
 
-    Public Property DBMS As eDBMS = eDBMS.None
+    Public Property DBMS As eDBMS = eDBMS.eUnbekannt
     Public Property Name As String = ""
     Public Property TriggerProcedureSQL As String = ""
     ''' <summary>
@@ -223,7 +223,7 @@ Public Class clsTriggerProcedures
         sb.Append("DELETE FROM tblDatenGeometrie WHERE tblDatenGeometrie.GUID_Daten=NEW.GUID_Daten; ")
         sb.Append("DELETE FROM tblDatenRegionen WHERE tblDatenRegionen.GUID_Daten=NEW.GUID_Daten; ")
         sb.Append("END IF; END IF; RETURN NEW;")
-        _TriggerProcedures.Add(New clsTriggerProcedure(318, "MBCS_Update_Coords_Daten", sb.ToString, eDBMS.PostgreSQL))
+        _TriggerProcedures.Add(New clsTriggerProcedure(318, "MBCS_Update_Coords_Daten", sb.ToString, eDBMS.ePostGreSQL))
 
         sb.Clear()
         sb.Append("IF TG_OP = 'UPDATE' THEN ")
@@ -231,7 +231,7 @@ Public Class clsTriggerProcedures
         sb.Append("IF OLD.WKB != NEW.WKB THEN ")
         sb.Append("DELETE FROM tblGeometrieGeometrie WHERE tblGeometrieGeometrie.GUID_Ort=NEW.GUID_Ort; ")
         sb.Append("END IF; END IF; RETURN NEW;")
-        _TriggerProcedures.Add(New clsTriggerProcedure(318, "MBCS_Update_Coords_Geometrie", sb.ToString, eDBMS.PostgreSQL))
+        _TriggerProcedures.Add(New clsTriggerProcedure(318, "MBCS_Update_Coords_Geometrie", sb.ToString, eDBMS.ePostGreSQL))
 
 
         ColumnNames.Clear()
@@ -250,14 +250,14 @@ Public Class clsTriggerProcedures
             sb.Append("IF (SELECT ID_LockType FROM tblLockStatus WHERE tblLockStatus.GUID_Item = NEW." & ColumnName & ") > 0 THEN ")
             sb.Append("RAISE EXCEPTION 'Datensatz im Änderungsschutz';")
             sb.Append("END IF; RETURN NEW;")
-            _TriggerProcedures.Add(New clsTriggerProcedure(318, "MBCS_LockStatus_New_" & ColumnName, sb.ToString, eDBMS.PostgreSQL))
+            _TriggerProcedures.Add(New clsTriggerProcedure(318, "MBCS_LockStatus_New_" & ColumnName, sb.ToString, eDBMS.ePostGreSQL))
 
             sb.Clear()
             sb.Append("IF (SELECT ID_LockType FROM tblLockStatus WHERE tblLockStatus.GUID_Item = OLD." & ColumnName & ") > 0 THEN ")
             sb.Append("RAISE EXCEPTION 'Datensatz im Änderungsschutz';")
             ' NEW is NULL for a DELETE, so the old row is checked and returned.
             sb.Append("END IF; RETURN OLD;")
-            _TriggerProcedures.Add(New clsTriggerProcedure(318, "MBCS_LockStatus_Old_" & ColumnName, sb.ToString, eDBMS.PostgreSQL))
+            _TriggerProcedures.Add(New clsTriggerProcedure(318, "MBCS_LockStatus_Old_" & ColumnName, sb.ToString, eDBMS.ePostGreSQL))
 
         Next
 

@@ -69,7 +69,7 @@ Public Class clsTriggers
 		vStr.Append("END ")
 		vStr.Append("END")
 		' IsDeleteTriggerOnCheck is set only on the SQL Server entries.
-		Me._Triggers.Add(New clsTrigger(242, "MBCS_tblDaten_Update_Coords", "tblDaten", vStr.ToString, eDBMS.SQLServer) With {.IsDeleteTriggerOnCheck = True})
+		Me._Triggers.Add(New clsTrigger(242, "MBCS_tblDaten_Update_Coords", "tblDaten", vStr.ToString, eDBMS.eSQLServer) With {.IsDeleteTriggerOnCheck = True})
 
 		'Delete Oracle
 		vStr.Clear()
@@ -84,7 +84,7 @@ Public Class clsTriggers
 		vStr.Append("DELETE FROM TBLDATENREGIONEN WHERE TBLDATENREGIONEN.GUID_DATEN=:OLD.GUID_DATEN; ")
 		vStr.Append("END IF;")
 		vStr.Append("END; ")
-		Me._Triggers.Add(New clsTrigger(368, "MBCS_tblDaten_Update_Coords", "tblDaten", vStr.ToString, eDBMS.Oracle))
+		Me._Triggers.Add(New clsTrigger(368, "MBCS_tblDaten_Update_Coords", "tblDaten", vStr.ToString, eDBMS.eOracle))
 
 		'Delete PostgreSQL
 		vStr.Clear()
@@ -93,7 +93,7 @@ Public Class clsTriggers
 		vStr.Append("BEFORE UPDATE ON tblDaten ")
 		vStr.Append("FOR EACH ROW ")
 		vStr.Append("EXECUTE PROCEDURE MBCS_Update_Coords_Daten(); ")
-		Me._Triggers.Add(New clsTrigger(318, "MBCS_tblDaten_Update_Coords", "tblDaten", vStr.ToString, eDBMS.PostgreSQL))
+		Me._Triggers.Add(New clsTrigger(318, "MBCS_tblDaten_Update_Coords", "tblDaten", vStr.ToString, eDBMS.ePostGreSQL))
 
 		'Trigger zur Definition der Koordinatentoleranz für die Geometrie einer Meldung (tblTrash)
 		'Delete SQLServer
@@ -110,7 +110,7 @@ Public Class clsTriggers
 		vStr.Append("END ")
 		vStr.Append("END ")
 		vStr.Append("END")
-		Me._Triggers.Add(New clsTrigger(242, "MBCS_tblTrash_Update_Coords", "tblTrash", vStr.ToString, eDBMS.SQLServer) With {.IsDeleteTriggerOnCheck = True})
+		Me._Triggers.Add(New clsTrigger(242, "MBCS_tblTrash_Update_Coords", "tblTrash", vStr.ToString, eDBMS.eSQLServer) With {.IsDeleteTriggerOnCheck = True})
 
 		'Delete Oracle
 		vStr.Clear()
@@ -125,14 +125,14 @@ Public Class clsTriggers
 		vStr.Append("DELETE FROM TBLDATENREGIONEN WHERE TBLDATENREGIONEN.GUID_DATEN=:OLD.GUID_DATEN; ")
 		vStr.Append("END IF;")
 		vStr.Append("END; ")
-		Me._Triggers.Add(New clsTrigger(368, "MBCS_tblTrash_Update_Coords", "tblTrash", vStr.ToString, eDBMS.Oracle))
+		Me._Triggers.Add(New clsTrigger(368, "MBCS_tblTrash_Update_Coords", "tblTrash", vStr.ToString, eDBMS.eOracle))
 
 		'Delete PostgreSQL
 		vStr.Clear()
 		vStr.Append("BEFORE UPDATE ON tblTrash ")
 		vStr.Append("FOR EACH ROW ")
 		vStr.Append("EXECUTE PROCEDURE MBCS_Update_Coords_Daten(); ")
-		Me._Triggers.Add(New clsTrigger(318, "MBCS_tblTrash_Update_Coords", "tblTrash", vStr.ToString, eDBMS.PostgreSQL))
+		Me._Triggers.Add(New clsTrigger(318, "MBCS_tblTrash_Update_Coords", "tblTrash", vStr.ToString, eDBMS.ePostGreSQL))
 
 		'Trigger zur Definition der Koordinatentoleranz für die Geometrie eines Ortes (tblGeometrie)
 		'Delete SQLServer
@@ -150,7 +150,7 @@ Public Class clsTriggers
 		vStr.Append("END ")
 		vStr.Append("END ")
 		vStr.Append("END")
-		Me._Triggers.Add(New clsTrigger(242, "MBCS_tblGeometrie_Update_Coords", "tblGeometrie", vStr.ToString, eDBMS.SQLServer) With {.IsDeleteTriggerOnCheck = True})
+		Me._Triggers.Add(New clsTrigger(242, "MBCS_tblGeometrie_Update_Coords", "tblGeometrie", vStr.ToString, eDBMS.eSQLServer) With {.IsDeleteTriggerOnCheck = True})
 
 		'Delete Oracle
 		vStr.Clear()
@@ -165,14 +165,14 @@ Public Class clsTriggers
 		vStr.Append("END; ")
 		' The Oracle name is spelled "Up_Coords", not "Update_Coords". Any lookup by name for
 		' Oracle has to use this spelling.
-		Me._Triggers.Add(New clsTrigger(368, "MBCS_tblGeometrie_Up_Coords", "tblGeometrie", vStr.ToString, eDBMS.Oracle))
+		Me._Triggers.Add(New clsTrigger(368, "MBCS_tblGeometrie_Up_Coords", "tblGeometrie", vStr.ToString, eDBMS.eOracle))
 
 		'Delete PostgreSQL
 		vStr.Clear()
 		vStr.Append("BEFORE UPDATE ON tblGeometrie ")
 		vStr.Append("FOR EACH ROW ")
 		vStr.Append("EXECUTE PROCEDURE MBCS_Update_Coords_Geometrie(); ")
-		Me._Triggers.Add(New clsTrigger(318, "MBCS_tblGeometrie_Update_Coords", "tblGeometrie", vStr.ToString, eDBMS.PostgreSQL))
+		Me._Triggers.Add(New clsTrigger(318, "MBCS_tblGeometrie_Update_Coords", "tblGeometrie", vStr.ToString, eDBMS.ePostGreSQL))
 
 		'Tabellen, für die jeweils Sperr-Trigger erstellt werden sollen, wie z.B. 
 		'CREATE OR REPLACE TRIGGER MBCS_tblDaten_LOCK_UP AFTER UPDATE OR INSERT ON TBLDATEN 
@@ -225,7 +225,7 @@ Public Class clsTriggers
 			vStr.Append("ROLLBACK TRANSACTION RETURN ")
 			vStr.Append("END ")
 			vStr.Append("END")
-			Me._Triggers.Add(New clsTrigger(TriggerSpec.TableVersion_SQLServer, "MBCS_" & TriggerSpec.TableName & "_LockStatus_Update", TriggerSpec.TableName, vStr.ToString, eDBMS.SQLServer) With {.IsDeleteTriggerOnCheck = True})
+			Me._Triggers.Add(New clsTrigger(TriggerSpec.TableVersion_SQLServer, "MBCS_" & TriggerSpec.TableName & "_LockStatus_Update", TriggerSpec.TableName, vStr.ToString, eDBMS.eSQLServer) With {.IsDeleteTriggerOnCheck = True})
 
 			'Trigger auf Delete
 			vStr.Clear()
@@ -240,7 +240,7 @@ Public Class clsTriggers
 			vStr.Append("ROLLBACK TRANSACTION RETURN ")
 			vStr.Append("END ")
 			vStr.Append("END")
-			Me._Triggers.Add(New clsTrigger(TriggerSpec.TableVersion_SQLServer, "MBCS_" & TriggerSpec.TableName & "_LockStatus_Delete", TriggerSpec.TableName, vStr.ToString, eDBMS.SQLServer) With {.IsDeleteTriggerOnCheck = True})
+			Me._Triggers.Add(New clsTrigger(TriggerSpec.TableVersion_SQLServer, "MBCS_" & TriggerSpec.TableName & "_LockStatus_Delete", TriggerSpec.TableName, vStr.ToString, eDBMS.eSQLServer) With {.IsDeleteTriggerOnCheck = True})
 
 			'Trigger auf Insert und Update Oracle
 			vStr.Clear()
@@ -261,7 +261,7 @@ Public Class clsTriggers
 			vStr.Append("END;")
 			' The Oracle name uses the shortened identifier, while the trigger is still created on
 			' the full table name.
-			Me._Triggers.Add(New clsTrigger(TriggerSpec.TableVersion_Oracle, "MBCS_" & TriggerSpec.TableNameIdentifierOracle & "_LOCK_UP", TriggerSpec.TableName, vStr.ToString, eDBMS.Oracle))
+			Me._Triggers.Add(New clsTrigger(TriggerSpec.TableVersion_Oracle, "MBCS_" & TriggerSpec.TableNameIdentifierOracle & "_LOCK_UP", TriggerSpec.TableName, vStr.ToString, eDBMS.eOracle))
 
 			'Trigger auf Delete Oracle
 			vStr.Clear()
@@ -276,7 +276,7 @@ Public Class clsTriggers
 			vStr.Append("RAISE_APPLICATION_ERROR(-20101,'Datensatz im Änderungsschutz'); ")
 			vStr.Append("END IF; ")
 			vStr.Append("END;")
-			Me._Triggers.Add(New clsTrigger(TriggerSpec.TableVersion_Oracle, "MBCS_" & TriggerSpec.TableNameIdentifierOracle & "_LOCK_DE", TriggerSpec.TableName, vStr.ToString, eDBMS.Oracle))
+			Me._Triggers.Add(New clsTrigger(TriggerSpec.TableVersion_Oracle, "MBCS_" & TriggerSpec.TableNameIdentifierOracle & "_LOCK_DE", TriggerSpec.TableName, vStr.ToString, eDBMS.eOracle))
 
 			'Trigger auf Insert und Update
 			vStr.Clear()
@@ -289,14 +289,14 @@ Public Class clsTriggers
 			vStr.Append("EXECUTE PROCEDURE MBCS_LockStatus_New_" & TriggerSpec.FieldName & "()")
 			' Same trigger name as the SQL Server entry. The two are told apart only by the DBMS
 			' value.
-			Me._Triggers.Add(New clsTrigger(TriggerSpec.TableVersion_PostgreSQL, "MBCS_" & TriggerSpec.TableName & "_LockStatus_Update", TriggerSpec.TableName, vStr.ToString, eDBMS.PostgreSQL))
+			Me._Triggers.Add(New clsTrigger(TriggerSpec.TableVersion_PostgreSQL, "MBCS_" & TriggerSpec.TableName & "_LockStatus_Update", TriggerSpec.TableName, vStr.ToString, eDBMS.ePostGreSQL))
 
 			'Trigger auf Delete
 			vStr.Clear()
 			vStr.Append("BEFORE DELETE ON " & TriggerSpec.TableName.ToUpper & " ")
 			vStr.Append("FOR EACH ROW ")
 			vStr.Append("EXECUTE PROCEDURE MBCS_LockStatus_Old_" & TriggerSpec.FieldName & "()")
-			Me._Triggers.Add(New clsTrigger(TriggerSpec.TableVersion_PostgreSQL, "MBCS_" & TriggerSpec.TableName & "_LockStatus_Delete", TriggerSpec.TableName, vStr.ToString, eDBMS.PostgreSQL))
+			Me._Triggers.Add(New clsTrigger(TriggerSpec.TableVersion_PostgreSQL, "MBCS_" & TriggerSpec.TableName & "_LockStatus_Delete", TriggerSpec.TableName, vStr.ToString, eDBMS.ePostGreSQL))
 
 		Next TriggerSpec
 

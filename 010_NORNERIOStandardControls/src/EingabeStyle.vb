@@ -20,7 +20,7 @@ Public Class EingabeStyle
     ''' into a plain ButtonClick. The other arguments are passed by reference so the handler sets
     ''' dialog type, title, filter, 1-based filter index and the starting path.
     ''' </summary>
-    Public Event FileDialog(ByRef Cancel As Boolean, ByRef DialogType As Eingabe.eDialogType, ByRef Title As String, ByRef FileFilter As String, ByRef FilterIndex As Integer, ByRef sFileName As String)
+    Public Event FileDialog(ByRef Cancel As Boolean, ByRef DialogType As EingabeStyle.eDialogType, ByRef Title As String, ByRef FileFilter As String, ByRef FilterIndex As Integer, ByRef sFileName As String)
 
     Public Event ControlKeyDown(Sender As Object, e As System.Windows.Forms.KeyEventArgs)
     Public Event ControlMouseClick(Sender As Object, e As System.Windows.Forms.MouseEventArgs)
@@ -1444,7 +1444,7 @@ Public Class EingabeStyle
     Private Sub btnEingabe_FileDialog(sender As Object, e As System.EventArgs) Handles btnEingabe.Click
         Dim Cancel As Boolean = True
         Dim Dialog As System.Windows.Forms.DialogResult
-        Dim DialogType As Eingabe.eDialogType
+        Dim DialogType As EingabeStyle.eDialogType
         Dim DialogText As String = ""
         Dim DialogFilter As String = "Alle Dateien|*.*"
         Dim DialogFilterIndex As Integer = 1
@@ -1470,17 +1470,17 @@ Public Class EingabeStyle
             ' Default titles are used only when the handler supplied none.
             If DialogTitle = "" Then
                 Select Case DialogType
-                    Case Eingabe.eDialogType.FolderBrowserDialog
+                    Case EingabeStyle.eDialogType.FolderBrowserDialog
                         DialogTitle = "Verzeichnis wählen"
-                    Case Eingabe.eDialogType.OpenFileDialog
+                    Case EingabeStyle.eDialogType.OpenFileDialog
                         DialogTitle = "Datei öffnen..."
-                    Case Eingabe.eDialogType.OpenSaveDialog
+                    Case EingabeStyle.eDialogType.OpenSaveDialog
                         DialogTitle = "Datei speichern..."
                 End Select
             End If
 
             Select Case DialogType
-                Case Eingabe.eDialogType.FolderBrowserDialog
+                Case EingabeStyle.eDialogType.FolderBrowserDialog
                     Dim myOpenFileDialog As New System.Windows.Forms.FolderBrowserDialog
                     With myOpenFileDialog
                         .Description = DialogTitle
@@ -1507,7 +1507,7 @@ Public Class EingabeStyle
                         DialogText = .SelectedPath
                     End With
 
-                Case Eingabe.eDialogType.OpenFileDialog
+                Case EingabeStyle.eDialogType.OpenFileDialog
                     Dim myOpenFileDialog As New System.Windows.Forms.OpenFileDialog
                     With myOpenFileDialog
 
@@ -1534,7 +1534,7 @@ Public Class EingabeStyle
                             Exit Sub
                         End If
                     End With
-                Case Eingabe.eDialogType.OpenSaveDialog
+                Case EingabeStyle.eDialogType.OpenSaveDialog
                     Dim myOpenFileDialog As New System.Windows.Forms.SaveFileDialog
                     With myOpenFileDialog
 

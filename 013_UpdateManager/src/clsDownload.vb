@@ -10,7 +10,7 @@ Imports System.Security
 Imports UpdateManager.clsEnums.eMenuConstants
 
 Public Class clsDownload
-    Private Const cWebService As String = "https://service.melrevik.de/Updates_V4.asmx"
+    Private ReadOnly cWebService As String = My.Settings._melrevik_Update_Manager_de_3_4_u_service_SWUpdate
 
     Private mHost As String
     Private mUsername As String
@@ -401,13 +401,13 @@ Public Class clsDownload
     Public Function CheckWebConnection() As Boolean
         Dim myConnection As Boolean = False
         Try
-            myConnection = My.Computer.Network.Ping("www.google.com", 500)
+            myConnection = My.Computer.Network.Ping(My.Settings.WebCheckHost, 500)
         Catch ex As Exception
 
         End Try
         Try
             If myConnection = False Then             ' Prüfung über eine normale Webaktion
-                Dim myWebRequest As HttpWebRequest = WebRequest.Create("https://www.google.de")
+                Dim myWebRequest As HttpWebRequest = WebRequest.Create(My.Settings.WebCheckUrl)
                 ' Das Standard Webproxy wird genutzt.
                 Dim wp As System.Net.IWebProxy = System.Net.WebRequest.GetSystemWebProxy()
                 wp.Credentials = System.Net.CredentialCache.DefaultCredentials

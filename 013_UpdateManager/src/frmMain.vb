@@ -1249,7 +1249,7 @@ Public Class frmMain
         Dim bRet = False
 
         Try
-            bRet = My.Computer.Network.Ping("www.google.com", 200)
+            bRet = My.Computer.Network.Ping(My.Settings.WebCheckHost, 200)
         Catch ex As Exception
 
         End Try
@@ -1258,7 +1258,7 @@ Public Class frmMain
         Try
 
             If bRet = False Then
-                Dim req As HttpWebRequest = WebRequest.Create("https://www.google.de")
+                Dim req As HttpWebRequest = WebRequest.Create(My.Settings.WebCheckUrl)
                 Dim defaultProxy As IWebProxy = WebRequest.GetSystemWebProxy
                 defaultProxy.Credentials = CredentialCache.DefaultCredentials
                 req.Proxy = defaultProxy

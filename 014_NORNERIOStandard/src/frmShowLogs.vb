@@ -227,7 +227,7 @@ Public Class frmShowLogs
 		DBMS = Access.DBMS(Me.mConnection)
 		' The two commands differ only in writing TOP(10000) or TOP 10000. Either way, at most the
 		' 10000 newest rows by Date are shown.
-		If DBMS = eDBMS.SqlServerCE40 Then
+		If DBMS = eDBMS.eSQLServerCompact Then
 			SQLCommand = "SELECT TOP(10000) ID_Type,Date,LogText,Username,ID_Log,Obj,Func FROM " & mLogTableName & " WHERE ID_Type IN (" & FilterString & ") ORDER BY Date DESC"
 		Else
 			SQLCommand = "SELECT TOP 10000 ID_Type,Date,LogText,Username,ID_Log,Obj,Func FROM " & mLogTableName & " WHERE ID_Type IN (" & FilterString & ") ORDER BY Date DESC"

@@ -1,4 +1,4 @@
-Imports DotSpatial.Topology
+Imports NetTopologySuite.Geometries
 Imports DotSpatial.Data
 Imports DotSpatial.Projections
 Imports System.Xml

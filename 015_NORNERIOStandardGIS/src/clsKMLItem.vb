@@ -1,4 +1,4 @@
-Imports DotSpatial.Topology
+Imports NetTopologySuite.Geometries
 Imports System.Text
 
 ''' <summary>

@@ -2,7 +2,7 @@ Imports System.IO
 Imports NORNERIO.Standard.Components
 Imports DotSpatial.Data
 Imports DotSpatial.Projections
-Imports DotSpatial.Topology
+Imports NetTopologySuite.Geometries
 Imports System.Xml
 
 Partial Public Class clsRaster

@@ -4,7 +4,7 @@ Imports System.Xml
 Imports DotSpatial.Data
 Imports DotSpatial.Projections
 Imports DotSpatial.Symbology
-Imports DotSpatial.Topology
+Imports NetTopologySuite.Geometries
 Imports System.IO
 Imports System.Drawing
 Imports System.Windows.Forms

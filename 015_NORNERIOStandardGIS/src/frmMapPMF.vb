@@ -1,4 +1,4 @@
-Imports DotSpatial.Topology
+Imports NetTopologySuite.Geometries
 
 Public Class frmMapPMF
 

@@ -24,6 +24,15 @@ End Class
 ''' </summary>
 Public Class Firma
     Public Property Firma As String = ""
+    ''' <summary>The company name under the name the footer uses; the same value as <see cref="Firma"/>.</summary>
+    Public Property Name As String
+        Get
+            Return Firma
+        End Get
+        Set(value As String)
+            Firma = value
+        End Set
+    End Property
     Public Property Adresse As String = ""
     Public Property PLZ As String = ""
     Public Property Ort As String = ""

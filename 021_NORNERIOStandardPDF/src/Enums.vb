@@ -63,6 +63,18 @@ Public Class Enums
         e34u = 2
         eFirma = 3
         e34uGutachten = 4
+        A4_Portrait_DIN5008_0Falz = 5
+        A4_Portrait_DIN5008_3Falz = 6
+        A4_Portrait_DIN5008_4Falz = 7
+    End Enum
+
+    ''' <summary>
+    ''' Horizontal paragraph alignment; the values are those of iTextSharp's Element.ALIGN_*.
+    ''' </summary>
+    Public Enum TextAlignment As Integer
+        LEFT = 0
+        CENTER = 1
+        RIGHT = 2
     End Enum
 
 End Class

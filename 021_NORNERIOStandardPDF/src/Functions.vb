@@ -79,7 +79,7 @@ Public Class Functions
       Height = CInt((200 * Height) / Width)
       Width = 200
     End If
-    Dim pdfImage As iTextSharp.text.Image = iTextSharp.text.Image.GetInstance(oImage, oImage.RawFormat)
+    Dim pdfImage As iTextSharp.text.Image = iTextSharp.text.Image.GetInstance(ImageBytes(oImage, oImage.RawFormat))
     pdfImage.ScaleAbsolute(Width, Height)
 
     Dim cb As PdfContentByte = Writer.DirectContent
@@ -206,7 +206,7 @@ Public Class Functions
 
     If oImage Is Nothing Then Return False
 
-    Dim logo As iTextSharp.text.Image = iTextSharp.text.Image.GetInstance(oImage, System.Drawing.Imaging.ImageFormat.Bmp)
+    Dim logo As iTextSharp.text.Image = iTextSharp.text.Image.GetInstance(ImageBytes(oImage, System.Drawing.Imaging.ImageFormat.Bmp))
 
     '-> horizontal/vertikal ausrichten
     logo.ScaleAbsolute(185, 86)
@@ -727,6 +727,21 @@ Public Class Functions
     ' numeric /Count was found.
     Return -1
 
+  End Function
+
+  ''' <summary>
+  ''' The picture as file bytes for iTextSharp, which reads PNG, JPEG, GIF and BMP data itself. A JPEG
+  ''' stays JPEG; every other format (also in-memory bitmaps) is written as PNG.
+  ''' </summary>
+  Private Shared Function ImageBytes(oImage As System.Drawing.Image, Format As System.Drawing.Imaging.ImageFormat) As Byte()
+    Using oStream As New MemoryStream
+      If Format IsNot Nothing AndAlso Format.Guid = System.Drawing.Imaging.ImageFormat.Jpeg.Guid Then
+        oImage.Save(oStream, System.Drawing.Imaging.ImageFormat.Jpeg)
+      Else
+        oImage.Save(oStream, System.Drawing.Imaging.ImageFormat.Png)
+      End If
+      Return oStream.ToArray
+    End Using
   End Function
 
 End Class

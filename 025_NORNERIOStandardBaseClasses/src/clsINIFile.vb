@@ -2,13 +2,13 @@
 ''' Thin wrapper over the ANSI private-profile functions of the Windows API. All calls use the
 ''' current Pfad.
 ''' </summary>
-Public Class clsINIFile
+Partial Public Class clsINIFile
 
     Private Pfad As String
 
 #Region "Import Externer DLL's"
     ' API-Funktionen einbinden
-    Private Declare Ansi Function GetPrivateProfileString Lib "kernel32" _
+    Private Declare Ansi Function GetPrivateProfileStringApi Lib "kernel32" _
         Alias "GetPrivateProfileStringA" (
         ByVal lpApplicationName As String,
         ByVal lpSchlüsselName As String,
@@ -19,7 +19,7 @@ Public Class clsINIFile
     ) As Integer
 
 
-    Private Declare Ansi Function WritePrivateProfileString Lib "kernel32" _
+    Private Declare Ansi Function WritePrivateProfileStringApi Lib "kernel32" _
         Alias "WritePrivateProfileStringA" (
         ByVal lpApplicationName As String,
         ByVal lpKeyName As String,
@@ -30,7 +30,7 @@ Public Class clsINIFile
     ''' The same API entry as WritePrivateProfileString. Passing 0 for key and value sends null
     ''' pointers, which removes the whole section.
     ''' </summary>
-    Private Declare Ansi Function DeletePrivateProfileSection Lib "kernel32" _
+    Private Declare Ansi Function DeletePrivateProfileSectionApi Lib "kernel32" _
         Alias "WritePrivateProfileStringA" (
         ByVal Section As String,
         ByVal NoKey As Integer,

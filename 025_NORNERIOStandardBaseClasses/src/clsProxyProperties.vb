@@ -95,4 +95,13 @@ Public Class clsProxyProperties
         End Get
     End Property
 
+    ''' <summary>
+    ''' Whether Other holds the same proxy settings (type, URL, port, user name and password)
+    ''' </summary>
+    Public Function IstGleich(ByVal Other As clsProxyProperties) As Boolean
+        If Other Is Nothing Then Return False
+        Return Me.ProxyType = Other.ProxyType AndAlso String.Equals(Me.URL, Other.URL) AndAlso Me.Port = Other.Port _
+            AndAlso String.Equals(Me.UserName, Other.UserName) AndAlso String.Equals(Me.Password, Other.Password)
+    End Function
+
 End Class

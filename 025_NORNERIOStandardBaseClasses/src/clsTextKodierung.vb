@@ -14,7 +14,7 @@ Public NotInheritable Class clsTextKodierung
 		If _Angemeldet Then Return
 
 		' Without this provider, .NET cannot resolve legacy code pages such as 1252 by number.
-		Encoding.RegisterProvider(CodePagesEncodingProvider.Instance)
+		' .NET Framework 4.8 kennt die Codepages selbst; CodePagesEncodingProvider gibt es nur unter .NET Core.
 		_Angemeldet = True
 	End Sub
 

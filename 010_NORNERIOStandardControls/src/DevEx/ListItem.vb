@@ -4,6 +4,10 @@ Public Class ListItem
     Public Property DisplayText As String
     Public Property ShortText As String
     Public Property Tag As Object
+    Public Property LongText As String
+    Public Property Image As System.Drawing.Image
+    Public Sub New()
+    End Sub
     Public Sub New(value As Object, displayText As String)
         Me.Value = value
         Me.DisplayText = displayText

@@ -127,7 +127,7 @@ Namespace DevEx
             End If
             ' A call from a background thread is marshalled to the host's UI thread and repeated
             ' there. On that thread InvokeRequired is false, so the recursion ends after one step.
-            If oWirtsform IsNot Nothing AndAlso oWirtsform.InvokeRequired Then Return oWirtsform.Invoke(Of eTaskDialogErgebnis)(Function() Anzeigen(oDialog, Wirt))
+            If oWirtsform IsNot Nothing AndAlso oWirtsform.InvokeRequired Then Return CType(oWirtsform.Invoke(New Func(Of eTaskDialogErgebnis)(Function() Anzeigen(oDialog, Wirt))), eTaskDialogErgebnis)
             ' Only a visible host is used for centring. A hidden host stays the owner, but the
             ' dialog is centred on the screen.
             If oWirtsform IsNot Nothing AndAlso oWirtsform.Visible Then

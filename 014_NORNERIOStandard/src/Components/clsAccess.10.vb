@@ -14,10 +14,6 @@ Namespace Components
 
 #Region "Properties"
 
-        ''' <summary>
-        ''' Used as the caption of the message boxes this class shows.
-        ''' </summary>
-        Public Property AppTitle As String
 
 #End Region
 
@@ -51,14 +47,14 @@ Namespace Components
                     ' If neither provider name matches, oDBMS keeps the default value of eDBMS and
                     ' the Select below decides from that.
                     If UDL.ProviderName.ToLower.Contains("SQLOLEDB".ToLower) Or UDL.ProviderName.ToLower.Contains("SQLNCLI".ToLower) Then
-                        oDBMS = eDBMS.MSSQl
+                        oDBMS = eDBMS.eSQLServer
                     ElseIf UDL.ProviderName.ToLower.Contains("OraOLEDB".ToLower) Then
-                        oDBMS = eDBMS.Oracle
+                        oDBMS = eDBMS.eOracle
                     End If
 
                     Select Case oDBMS
 
-                        Case eDBMS.MSSQl
+                        Case eDBMS.eSQLServer
 
                             'Es soll ermittelt werden, obn die Datenbank auf dem Localhost ist, um zu sehen, ob
                             'sie gestartet ist.
@@ -145,7 +141,7 @@ Namespace Components
 
                             End If
 
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
 
                             If Not UseOLEDB Then
 
@@ -363,7 +359,7 @@ Namespace Components
 
                     With DBProps
 
-                        .DBMS = eDBMS.PostGre
+                        .DBMS = eDBMS.ePostGreSQL
                         .InitialCatalog = UDL_PostGre.InitialCatalog
                         .IntegratedSecurity = UDL_PostGre.IntegratedSecurity
                         .Password = UDL_PostGre.Password
@@ -497,11 +493,11 @@ Namespace Components
 
             ' The connection string is rebuilt from the parsed UDL data, so only what clsUDLData
             ' understood reaches the driver.
-            ConnectionString = UDL(True, False)
+            ConnectionString = UDL.GetConnectionString(True, False)
 
             Select Case oDBMS
 
-                Case eDBMS.MSSQl
+                Case eDBMS.eSQLServer
 
                     myConnection_SQLClient = GetConnection_SQLClient(ConnectionString)
                     ' Open followed by Close only tests that the server can be reached; a failure
@@ -512,7 +508,7 @@ Namespace Components
                     End If
                     Return myConnection_SQLClient
 
-                Case eDBMS.Oracle
+                Case eDBMS.eOracle
 
                     myConnection_OracleClient = GetConnection_OracleClient(ConnectionString, SetOracleToCI)
                     If myConnection_OracleClient.State <> ConnectionState.Open Then
@@ -521,7 +517,7 @@ Namespace Components
                     End If
                     Return myConnection_OracleClient
 
-                Case eDBMS.PostGre
+                Case eDBMS.ePostGreSQL
 
                     myConnection_NPGSQL = GetConnection_Npgsql(ConnectionString)
                     If myConnection_NPGSQL.State <> ConnectionState.Open Then
@@ -566,7 +562,7 @@ Namespace Components
 
             Select Case oDBMS
 
-                Case eDBMS.MSSQl
+                Case eDBMS.eSQLServer
 
                     If oProps.ServerName <> "" Then
 
@@ -590,7 +586,7 @@ Namespace Components
                     End If
 
 
-                Case eDBMS.Oracle
+                Case eDBMS.eOracle
 
 
                     If oProps.ServerName <> "" Then
@@ -611,7 +607,7 @@ Namespace Components
                     End If
 
 
-                Case eDBMS.MySql
+                Case eDBMS.eMySQL
 
                     If oProps.ServerName <> "" Then
                         myConnection_MySql = GetConnection_MySql(oProps.ServerName, oProps.InitialCatalog, oProps.UserID,
@@ -631,7 +627,7 @@ Namespace Components
                         Return myConnection_MySql
                     End If
 
-                Case eDBMS.PostGre
+                Case eDBMS.ePostGreSQL
 
                     If oProps.ServerName <> "" Then
                         myConnection_PostGre = GetConnection_Npgsql(oProps.ServerName,

@@ -23,7 +23,7 @@ Partial Public Class clsAccess
                 Criteria = " WHERE " & Criteria
             End If
 
-            If MyDBMS = eDBMS.Oracle Then
+            If MyDBMS = eDBMS.eOracle Then
                 strSQL = "SELECT COUNT(" & Expr & ") FROM " & Me.GetSchemaName(MyOleDbConnection, "", MyOleDbTransaction) & "." & Domain & Criteria
             Else
                 strSQL = "SELECT COUNT(" & Expr & ") FROM " & Domain & Criteria
@@ -167,7 +167,7 @@ Partial Public Class clsAccess
             End If
 
             strSQL = "SELECT COUNT(" & Expr & ") FROM " & Domain & Criteria
-            Me.UpdateQueryForDBMS_ISNULL(strSQL, eDBMS.Postgres)
+            Me.UpdateQueryForDBMS_ISNULL(strSQL, eDBMS.ePostGreSQL)
 
             Dim MyNpgsqlCommand As Npgsql.NpgsqlCommand
             If Transaction Is Nothing Then
@@ -314,7 +314,7 @@ Partial Public Class clsAccess
                 Criteria = " WHERE " & Criteria
             End If
 
-            If MyDBMS = eDBMS.Oracle Then
+            If MyDBMS = eDBMS.eOracle Then
                 'WICHTIG ist dass wenn die TOP-Option verwendet wird => Expr der ORDER BY Spalte entsprechen muss!!!
                 str = "SELECT * FROM (SELECT " & Expr & " FROM " & Me.GetSchemaName(MyOleDbConnection, "", MyOleDbTransaction) & "." & Domain & Criteria & " ORDER BY " & Expr & ") WHERE ROWNUM < 2"
             Else
@@ -486,7 +486,7 @@ Partial Public Class clsAccess
 
             str = "SELECT MIN(" & Expr & ") FROM " & Domain & Criteria
 
-            Me.UpdateQueryForDBMS_ISNULL(str, eDBMS.Postgres)
+            Me.UpdateQueryForDBMS_ISNULL(str, eDBMS.ePostGreSQL)
 
             If MyNpgsqlConnection.State = System.Data.ConnectionState.Closed Then
                 MyNpgsqlConnection.Open()

@@ -141,7 +141,7 @@ Namespace Components
                 'ggf. Where ergänzen
                 If Criteria <> "" Then Criteria = " WHERE " & Criteria
                 strSQL = "SELECT MAX(" & Expr & ") FROM " & Domain & Criteria
-                UpdateQueryForDBMS_ISNULL(strSQL, Enums.eDBMS.Postgree)
+                UpdateQueryForDBMS_ISNULL(strSQL, Enums.eDBMS.ePostGreSQL)
                 If cn.State = ConnectionState.Closed Then cn.Open()
                 Dim cmd As NpgsqlCommand
                 If Transaction Is Nothing Then
@@ -376,7 +376,7 @@ Namespace Components
                 'ggf. Where ergänzen
                 If Criteria <> "" Then Criteria = " WHERE " & Criteria
                 strSQL = "SELECT " & Expr & " FROM " & Domain & Criteria
-                UpdateQueryForDBMS_ISNULL(strSQL, Enums.eDBMS.Postgree)
+                UpdateQueryForDBMS_ISNULL(strSQL, Enums.eDBMS.ePostGreSQL)
                 If cn.State = ConnectionState.Closed Then cn.Open()
                 Dim cmd As NpgsqlCommand
                 If Transaction Is Nothing Then

@@ -181,7 +181,7 @@ Partial Public Class clsAccess
             If cConnection.State = ConnectionState.Closed Then cConnection.Open()
             ' This call runs before the command is built. The command gets sSQL as it stands after
             ' the call.
-            UpdateQueryForDBMS_ISNULL(sSQL, eDBMS.PostgreSQL)
+            UpdateQueryForDBMS_ISNULL(sSQL, eDBMS.ePostGreSQL)
             Dim uCommand As Npgsql.NpgsqlCommand
             If Transaction Is Nothing Then
                 uCommand = New Npgsql.NpgsqlCommand(sSQL, cConnection)
@@ -341,7 +341,7 @@ Partial Public Class clsAccess
             Dim cConnection As Npgsql.NpgsqlConnection = CType(Connection, Npgsql.NpgsqlConnection)
             Dim cTransaction As Npgsql.NpgsqlTransaction = CType(Transaction, Npgsql.NpgsqlTransaction)
             If cConnection.State = ConnectionState.Closed Then cConnection.Open()
-            UpdateQueryForDBMS_ISNULL(sSQL, eDBMS.PostgreSQL)
+            UpdateQueryForDBMS_ISNULL(sSQL, eDBMS.ePostGreSQL)
             Dim uCommand As Npgsql.NpgsqlCommand
             If Transaction Is Nothing Then
                 uCommand = New Npgsql.NpgsqlCommand(sSQL, cConnection)
@@ -418,7 +418,7 @@ Partial Public Class clsAccess
             If cConnection.State = ConnectionState.Closed Then cConnection.Open()
 
             Select Case nDBMS
-                Case eDBMS.Access
+                Case eDBMS.eAccess
                     Dim dtConstraints As System.Data.DataTable = cConnection.GetOleDbSchemaTable(System.Data.OleDb.OleDbSchemaGuid.Table_Constraints, Nothing)
                     ' Column 2 is TABLE_NAME and column 5 is CONSTRAINT_NAME, as listed below.
                     ' Both compare trimmed and case-insensitive.
@@ -438,9 +438,9 @@ Partial Public Class clsAccess
 
                 ' This query counts only foreign keys (type 'F'), so other named constraints on
                 ' the table give False.
-                Case eDBMS.SQL2000, eDBMS.SQL2005
+                Case eDBMS.eSQLServer, eDBMS.eSQLServer
                     sSQL = $"SELECT COUNT(*) FROM sys.foreign_keys AS k join sys.tables AS t ON t.object_id = k.parent_object_id WHERE k.type='F' AND t.name='{sTableName.Replace("'", "''")}' and k.name='{sConstraintName.Replace("'", "''")}'"
-                Case eDBMS.Oracle
+                Case eDBMS.eOracle
                     sSQL = $"SELECT COUNT(*) FROM user_constraints LEFT OUTER JOIN user_cons_columns ON user_constraints.constraint_name = user_cons_columns.constraint_name WHERE user_constraints.table_name='{sTableName.ToUpper.Replace("'", "''")}' AND user_cons_columns.column_name='{sConstraintName.Replace("'", "''")}'"
                     ' The whole statement is upper-cased, including both quoted literals, not just
                     ' the table name.

@@ -40,16 +40,16 @@ Partial Public Class clsAccess
             ' Access returns False at once, and any system without a Case leaves sSQL empty, so
             ' the check below skips the query and the result stays False.
             Select Case eDBMS
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess
                     Return False
 
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSSQL
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                     sSQL = "SELECT COUNT(*) FROM sys.triggers INNER JOIN sys.tables ON sys.triggers.parent_id = sys.tables.object_id WHERE sys.triggers.name = '" & sTriggerName.Replace("'", "''") & "' AND sys.tables.name = '" & sTableName.Replace("'", "''") & "'"
 
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Sybase
+                Case DBMSOther.Sybase
                     sSQL = "SELECT COUNT(*) FROM dbo.sysobjects INNER JOIN dbo.sysobjects AS A ON dbo.sysobjects.parent_obj = A.id WHERE OBJECTPROPERTY(dbo.sysobjects.id, N'IsTrigger') = 1 AND dbo.sysobjects.name = '" & sTriggerName.Replace("'", "''") & "' AND A.name = '" & sTableName.Replace("'", "''") & "'"
 
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
                     sSQL = "SELECT COUNT(*) FROM USER_TRIGGERS WHERE TRIGGER_NAME='" & sTriggerName.Replace("'", "''") & "' AND TABLE_NAME='" & sTableName.Replace("'", "''") & "'"
                     ' The Oracle dictionary stores unquoted names in upper case, so the whole
                     ' statement is upper-cased to make the literals match. For example, trigger
@@ -214,7 +214,7 @@ Partial Public Class clsAccess
             Select Case eDBMS
                 ' Sybase and Access are answered from the provider's schema collection, not from a
                 ' catalog query.
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Sybase, NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access
+                Case DBMSOther.Sybase, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess
                     dt = Conn.GetSchema("Views")
 
                     If dt IsNot Nothing Then
@@ -228,14 +228,14 @@ Partial Public Class clsAccess
                         Next
                     End If
 
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSSQL
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                     sSql = "SELECT COUNT(*) FROM INFORMATION_SCHEMA.VIEWS WHERE Table_Name='" & sViewName.Replace("'", "''") & "'"
 
                     If CInt(ExecuteScalar(Conn, sSql, 30, Trans, True)) > 0 Then
                         ExistView = True
                     End If
 
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
                     ' The name is upper-cased to match Oracle's dictionary, which stores unquoted
                     ' names in upper case.
                     sSql = "SELECT COUNT(*) FROM USER_VIEWS WHERE VIEW_NAME='" & sViewName.ToUpper.Replace("'", "''") & "'"
@@ -246,10 +246,10 @@ Partial Public Class clsAccess
 
                 ' Postgres and Empress behind OLE DB always report no view. Any other detected
                 ' system not listed here also leaves the default False.
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Postgres
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                     ExistView = False
 
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Empress
+                Case DBMSOther.Empress
                     ExistView = False
 
             End Select
@@ -381,7 +381,7 @@ Partial Public Class clsAccess
                 End If
 
                 Select Case eDBMS
-                    Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Sybase, NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access
+                    Case DBMSOther.Sybase, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess
                         dt = Conn.GetSchema("Tables")
 
                         If dt IsNot Nothing Then
@@ -393,7 +393,7 @@ Partial Public Class clsAccess
                             Next
                         End If
 
-                    Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSSQL
+                    Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                         ' Over OLE DB a temp table is looked up in the tempdb catalog only, with
                         ' no fallback probe as on a native SQL Server connection.
                         If IsTempTable Then
@@ -405,14 +405,14 @@ Partial Public Class clsAccess
                             ExistTable = True
                         End If
 
-                    Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle
+                    Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
                         sSql = "SELECT COUNT(*) FROM USER_TABLES WHERE TABLE_NAME='" & sTableName.ToUpper.Replace("'", "''") & "'"
 
                         If CInt(ExecuteScalar(Conn, sSql, 0, Trans, True)) > 0 Then
                             ExistTable = True
                         End If
 
-                    Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Postgres
+                    Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                         If sTableName.Contains(".") Then
                             s = sTableName.Split("."c)
 
@@ -430,7 +430,7 @@ Partial Public Class clsAccess
                             End If
                         End If
 
-                    Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Empress
+                    Case DBMSOther.Empress
                         Return False
 
                 End Select

@@ -45,7 +45,7 @@ Namespace Components
                 ' An OleDb connection can reach several engines, so the catalog query is chosen by
                 ' the engine DBMS reports, not by the connection type.
                 Select Case vDBMS
-                    Case BaseClasses.Enums.eDBMS.AccessACE2003, BaseClasses.Enums.eDBMS.MSSQL2000andOLEDB
+                    Case BaseClasses.Enums.eDBMS.eAccess, BaseClasses.Enums.eDBMS.eSQLServer
                         ' Existence is read from the column list of the returned result, not from
                         ' a catalog view. The comparison is trimmed and case-insensitive.
                         Dim ds As DataSet = GetDataSet(oCon, "SELECT TOP 1 * FROM " & sTableName, 0, False, oTran, True, 0)
@@ -56,7 +56,7 @@ Namespace Components
                             End If
                         Next
                         Return False
-                    Case BaseClasses.Enums.eDBMS.MSSQLCE
+                    Case BaseClasses.Enums.eDBMS.eSQLServerCompact
                         ' Names are compared exactly as given, without case folding, so the result
                         ' follows the database collation.
                         Dim sql As String = "SELECT COUNT(*)" &
@@ -69,7 +69,7 @@ Namespace Components
                         Else
                             Return False
                         End If
-                    Case BaseClasses.Enums.eDBMS.Oracle
+                    Case BaseClasses.Enums.eDBMS.eOracle
                         Dim s As String
 
                         ' USER_TAB_COLUMNS lists only tables owned by the connected user. Both
@@ -88,7 +88,7 @@ Namespace Components
                         Else
                             Return False
                         End If
-                    Case BaseClasses.Enums.eDBMS.PostgreSql
+                    Case BaseClasses.Enums.eDBMS.ePostGreSQL
                         Dim sql As String
                         ' A dotted name is read as "schema.table", and only the first two parts
                         ' are used. Without a dot, only the current schema is searched.
@@ -118,7 +118,7 @@ Namespace Components
                         End If
 
                         Return False
-                    Case BaseClasses.Enums.eDBMS.Paradox
+                    Case DBMSOther.Paradox
                         Return False
                     Case Else
                         Return Nothing
@@ -268,7 +268,7 @@ Namespace Components
                 If oCon.State = ConnectionState.Closed Then oCon.Open()
                 Dim sql As String
                 Select Case vDBMS
-                    Case BaseClasses.Enums.eDBMS.MSSQL2000andOLEDB
+                    Case BaseClasses.Enums.eDBMS.eSQLServer
                         sql = "SELECT Column_Default AS Column_Default" &
                             " FROM INFORMATION_SCHEMA.COLUMNS" &
                             " WHERE TABLE_NAME='" & TableName.Replace("'", "''") & "'" &
@@ -276,7 +276,7 @@ Namespace Components
 
                         ' NZ maps a DBNull default, meaning the column has none, to "".
                         sRet = NZ(ExecuteScalar(Connection, sql, nCommandTimeout, Transaction, True), "").ToString
-                    Case BaseClasses.Enums.eDBMS.Oracle
+                    Case BaseClasses.Enums.eDBMS.eOracle
                         Dim s As String
                         ' DATA_DEFAULT holds the text of the default expression. Names are trimmed
                         ' and upper-cased to match Oracle's stored identifiers.
@@ -342,7 +342,7 @@ Namespace Components
                 Dim vDBMS As BaseClasses.Enums.eDBMS = DBMS(oCon)
                 If oCon.State = ConnectionState.Closed Then oCon.Open()
                 Select Case vDBMS
-                    Case BaseClasses.Enums.eDBMS.MSSQL2000andOLEDB
+                    Case BaseClasses.Enums.eDBMS.eSQLServer
                         ' NOLOCK reads the catalog without waiting on schema locks held by other
                         ' sessions. The table is matched without a schema.
                         Dim sql As String = "SELECT COUNT(*) AS Anzahl" &
@@ -356,7 +356,7 @@ Namespace Components
                         Else
                             Return False
                         End If
-                    Case BaseClasses.Enums.eDBMS.MSSQLCE
+                    Case BaseClasses.Enums.eDBMS.eSQLServerCompact
                         Dim sql As String = "SELECT COUNT(*) AS Anzahl" &
                             " FROM INFORMATION_SCHEMA.Indexes" &
                             " WHERE TABLE_NAME='" & sTableName.Replace("'", "''") & "'" &
@@ -367,7 +367,7 @@ Namespace Components
                         Else
                             Return False
                         End If
-                    Case BaseClasses.Enums.eDBMS.AccessACE2003
+                    Case BaseClasses.Enums.eDBMS.eAccess
                         ' The OLE DB Indexes schema rowset is read by position: column 2 is
                         ' TABLE_NAME and column 5 is INDEX_NAME. There is one row per index
                         ' column, so the first matching row is enough.
@@ -380,7 +380,7 @@ Namespace Components
                             End If
                         Next
                         Return False
-                    Case BaseClasses.Enums.eDBMS.Oracle
+                    Case BaseClasses.Enums.eDBMS.eOracle
                         Dim sql As String = "SELECT COUNT(*) AS Anzahl" &
                             " FROM USER_INDEXES" &
                             " WHERE USER_INDEXES.TABLE_NAME ='" & sTableName.ToUpper.Replace("'", "''") & "'" &
@@ -391,7 +391,7 @@ Namespace Components
                         Else
                             Return False
                         End If
-                    Case BaseClasses.Enums.eDBMS.PostgreSql
+                    Case BaseClasses.Enums.eDBMS.ePostGreSQL
                         ' Names are lower-cased because PostgreSQL stores unquoted identifiers in
                         ' lower case. No schema filter is applied here, so an index of that name
                         ' on a same-named table in any schema counts.
@@ -405,7 +405,7 @@ Namespace Components
                         Else
                             Return False
                         End If
-                    Case BaseClasses.Enums.eDBMS.Paradox
+                    Case DBMSOther.Paradox
                         Return False
                     Case Else
                         Return False
@@ -527,9 +527,9 @@ Namespace Components
         Public Function MaxQueryLength(ByVal DBMS As NORNERIO.Standard.BaseClasses.Enums.eDBMS) As Integer
 
             Select Case DBMS
-                Case BaseClasses.Enums.eDBMS.Oracle
+                Case BaseClasses.Enums.eDBMS.eOracle
                     Return 10000
-                Case BaseClasses.Enums.eDBMS.AccessACE2003
+                Case BaseClasses.Enums.eDBMS.eAccess
                     Return 5000
                 Case Else
                     Return 10000

@@ -37,7 +37,7 @@ Namespace Components
                 CurrentDBMS = DBMS(Cn)
                 If CType(Connection, OleDbConnection).State = ConnectionState.Closed Then CType(Connection, OleDbConnection).Open()
                 Select Case CurrentDBMS
-                    Case eDBMS.MSSQL
+                    Case eDBMS.eSQLServer
                         If IsTempTable Then
                             ' Temporary tables live in tempdb, so its catalog views are queried
                             ' instead of the current database's. NOLOCK reads the catalog without
@@ -60,11 +60,11 @@ Namespace Components
                         ' index wins when the column belongs to several.
                         Return clsGlobalFunctions.NZ(ExecuteScalar(CType(Connection, OleDbConnection), SqlString, nCommandTimeout, Tr, False), "").ToString
 
-                    Case eDBMS.MSSQLCE
+                    Case eDBMS.eSQLServerCompact
                         SqlString = "SELECT INDEX_NAME FROM INFORMATION_SCHEMA.Indexes WHERE TABLE_NAME='" & sTableNameSql & "' AND COLUMN_NAME='" & sFieldNameSql & "'"
                         Return clsGlobalFunctions.NZ(ExecuteScalar(CType(Connection, OleDbConnection), SqlString, nCommandTimeout, Tr, False), "").ToString
 
-                    Case eDBMS.MSAccess
+                    Case eDBMS.eAccess
                         ' Access has no catalog query here, so the provider's Indexes schema is
                         ' read and filtered in code, outside any transaction. Rows are read by
                         ' column position, so the match depends on that schema's column order.
@@ -77,11 +77,11 @@ Namespace Components
                                 Return dvIndexRow(5).ToString
                             End If
                         Next
-                    Case eDBMS.Oracle
+                    Case eDBMS.eOracle
                         Return ""
-                    Case eDBMS.PostgreSQL
+                    Case eDBMS.ePostGreSQL
                         Return ""
-                    Case eDBMS.MySQL
+                    Case eDBMS.eMySQL
                         Return ""
                 End Select
 
@@ -255,7 +255,7 @@ Namespace Components
                         ' Oracle_MemoAsCLOB is not forwarded to the recursive call, which then
                         ' treats it as True. A zero length must therefore become 4000 here to get
                         ' VARCHAR2(4000 CHAR) instead of CLOB.
-                        If DBMS = eDBMS.Oracle Then
+                        If DBMS = eDBMS.eOracle Then
                             If TextField_Length = 0 AndAlso Oracle_MemoAsCLOB = False Then
                                 If TextField_UseUniCodeText Then
                                     TextField_Length = 2000
@@ -272,8 +272,8 @@ Namespace Components
                         Return GetSQLDataType(System.Type.GetType("System.String"), DBMS, , TextField_Length, True, 18, 8)
                     Case "GEOMETRY"
                         Select Case DBMS
-                            Case eDBMS.Oracle : Return "SDO.GEOMETRY"
-                            Case eDBMS.MSSQL : Return "GEOMETRY"
+                            Case eDBMS.eOracle : Return "SDO.GEOMETRY"
+                            Case eDBMS.eSQLServer : Return "GEOMETRY"
                             Case Else : Return ""
                         End Select
                     Case Else
@@ -294,65 +294,65 @@ Namespace Components
                      "system.int32",
                      "system.int64"
                     Select Case DBMS
-                        Case eDBMS.MSAccess : Return "INT"
-                        Case eDBMS.Oracle : Return "NUMBER(10)"
-                        Case eDBMS.MSSQLCE : Return "INTEGER"
-                        Case eDBMS.MSSQL : Return "INT"
-                        Case eDBMS.PostgreSQL : Return "BIGINT"
-                        Case eDBMS.MySQL : Return "BIGINT"
-                        Case eDBMS.SQLite : Return "INTEGER"
+                        Case eDBMS.eAccess : Return "INT"
+                        Case eDBMS.eOracle : Return "NUMBER(10)"
+                        Case eDBMS.eSQLServerCompact : Return "INTEGER"
+                        Case eDBMS.eSQLServer : Return "INT"
+                        Case eDBMS.ePostGreSQL : Return "BIGINT"
+                        Case eDBMS.eMySQL : Return "BIGINT"
+                        Case eDBMS.eSQLite : Return "INTEGER"
                     End Select
                 Case "system.guid"
                     Select Case DBMS
-                        Case eDBMS.MSAccess : Return "GUID"
+                        Case eDBMS.eAccess : Return "GUID"
                         ' 38 characters fit a GUID in braced form: 32 hex digits, 4 hyphens and 2
                         ' braces.
-                        Case eDBMS.Oracle : Return "VARCHAR2(38 CHAR)"
-                        Case eDBMS.MSSQLCE : Return "UNIQUEIDENTIFIER"
-                        Case eDBMS.MSSQL : Return "UNIQUEIDENTIFIER"
-                        Case eDBMS.PostgreSQL : Return "UUID"
-                        Case eDBMS.MySQL : Return "VARCHAR(38)"
-                        Case eDBMS.SQLite : Return "TEXT(38)"
+                        Case eDBMS.eOracle : Return "VARCHAR2(38 CHAR)"
+                        Case eDBMS.eSQLServerCompact : Return "UNIQUEIDENTIFIER"
+                        Case eDBMS.eSQLServer : Return "UNIQUEIDENTIFIER"
+                        Case eDBMS.ePostGreSQL : Return "UUID"
+                        Case eDBMS.eMySQL : Return "VARCHAR(38)"
+                        Case eDBMS.eSQLite : Return "TEXT(38)"
                     End Select
                 Case "system.date"
                     Select Case DBMS
-                        Case eDBMS.MSAccess : Return "DATE"
-                        Case eDBMS.Oracle : Return "DATE"
-                        Case eDBMS.MSSQLCE : Return "DATE"
-                        Case eDBMS.MSSQL : Return "DATE"
-                        Case eDBMS.PostgreSQL : Return "TIMESTAMP"
-                        Case eDBMS.MySQL : Return "DATETIME"
-                        Case eDBMS.SQLite : Return "DATETIME"
+                        Case eDBMS.eAccess : Return "DATE"
+                        Case eDBMS.eOracle : Return "DATE"
+                        Case eDBMS.eSQLServerCompact : Return "DATE"
+                        Case eDBMS.eSQLServer : Return "DATE"
+                        Case eDBMS.ePostGreSQL : Return "TIMESTAMP"
+                        Case eDBMS.eMySQL : Return "DATETIME"
+                        Case eDBMS.eSQLite : Return "DATETIME"
                     End Select
                 Case "system.datetime"
                     Select Case DBMS
-                        Case eDBMS.MSAccess : Return "DATE"
-                        Case eDBMS.Oracle : Return "DATE"
-                        Case eDBMS.MSSQLCE : Return "DATETIME"
-                        Case eDBMS.MSSQL : Return "DATETIME"
-                        Case eDBMS.PostgreSQL : Return "TIMESTAMP"
-                        Case eDBMS.MySQL : Return "DATETIME"
-                        Case eDBMS.SQLite : Return "DATETIME"
+                        Case eDBMS.eAccess : Return "DATE"
+                        Case eDBMS.eOracle : Return "DATE"
+                        Case eDBMS.eSQLServerCompact : Return "DATETIME"
+                        Case eDBMS.eSQLServer : Return "DATETIME"
+                        Case eDBMS.ePostGreSQL : Return "TIMESTAMP"
+                        Case eDBMS.eMySQL : Return "DATETIME"
+                        Case eDBMS.eSQLite : Return "DATETIME"
                     End Select
                 Case "system.boolean"
                     Select Case DBMS
-                        Case eDBMS.MSAccess : Return "BIT"
-                        Case eDBMS.Oracle : Return "NUMBER(1)"
-                        Case eDBMS.MSSQLCE : Return "BIT"
-                        Case eDBMS.MSSQL : Return "BIT"
-                        Case eDBMS.PostgreSQL : Return "SMALLINT"
-                        Case eDBMS.MySQL : Return "BIT"
-                        Case eDBMS.SQLite : Return "NUMERIC"
+                        Case eDBMS.eAccess : Return "BIT"
+                        Case eDBMS.eOracle : Return "NUMBER(1)"
+                        Case eDBMS.eSQLServerCompact : Return "BIT"
+                        Case eDBMS.eSQLServer : Return "BIT"
+                        Case eDBMS.ePostGreSQL : Return "SMALLINT"
+                        Case eDBMS.eMySQL : Return "BIT"
+                        Case eDBMS.eSQLite : Return "NUMERIC"
                     End Select
                 Case "system.byte"
                     Select Case DBMS
-                        Case eDBMS.MSAccess : Return "BYTE"
-                        Case eDBMS.Oracle : Return "NUMBER(3)"
-                        Case eDBMS.MSSQLCE : Return "TINYINT"
-                        Case eDBMS.MSSQL : Return "TINYINT"
-                        Case eDBMS.PostgreSQL : Return "SMALLINT"
-                        Case eDBMS.MySQL : Return "TINYINT"
-                        Case eDBMS.SQLite : Return "INTEGER"
+                        Case eDBMS.eAccess : Return "BYTE"
+                        Case eDBMS.eOracle : Return "NUMBER(3)"
+                        Case eDBMS.eSQLServerCompact : Return "TINYINT"
+                        Case eDBMS.eSQLServer : Return "TINYINT"
+                        Case eDBMS.ePostGreSQL : Return "SMALLINT"
+                        Case eDBMS.eMySQL : Return "TINYINT"
+                        Case eDBMS.eSQLite : Return "INTEGER"
                     End Select
                 Case "system.double"
                     ' Length 0 picks the engine's floating type. Otherwise a fixed-point type of
@@ -361,45 +361,45 @@ Namespace Components
                     ' REAL.
                     If NumberField_Length = 0 Then
                         Select Case DBMS
-                            Case eDBMS.MSAccess : Return "DOUBLE"
-                            Case eDBMS.Oracle : Return "NUMBER"
-                            Case eDBMS.MSSQLCE : Return "FLOAT"
-                            Case eDBMS.MSSQL : Return "FLOAT(53)"
-                            Case eDBMS.PostgreSQL : Return "DOUBLE PRECISION"
-                            Case eDBMS.MySQL : Return "DOUBLE"
-                            Case eDBMS.SQLite : Return "REAL"
+                            Case eDBMS.eAccess : Return "DOUBLE"
+                            Case eDBMS.eOracle : Return "NUMBER"
+                            Case eDBMS.eSQLServerCompact : Return "FLOAT"
+                            Case eDBMS.eSQLServer : Return "FLOAT(53)"
+                            Case eDBMS.ePostGreSQL : Return "DOUBLE PRECISION"
+                            Case eDBMS.eMySQL : Return "DOUBLE"
+                            Case eDBMS.eSQLite : Return "REAL"
                         End Select
                     End If
                     Select Case DBMS
-                        Case eDBMS.MSAccess : Return "DOUBLE"
-                        Case eDBMS.Oracle : Return "NUMBER(" & CStr(NumberField_Length) & "," & CStr(NumberField_Precision) & ")"
-                        Case eDBMS.MSSQLCE : Return "DECIMAL(" & CStr(NumberField_Length) & "," & CStr(NumberField_Precision) & ")"
-                        Case eDBMS.MSSQL : Return "DECIMAL(" & CStr(NumberField_Length) & "," & CStr(NumberField_Precision) & ")"
-                        Case eDBMS.PostgreSQL : Return "DECIMAL(" & CStr(NumberField_Length) & "," & CStr(NumberField_Precision) & ")"
-                        Case eDBMS.MySQL : Return "DECIMAL(" & CStr(NumberField_Length) & "," & CStr(NumberField_Precision) & ")"
-                        Case eDBMS.SQLite : Return "REAL"
+                        Case eDBMS.eAccess : Return "DOUBLE"
+                        Case eDBMS.eOracle : Return "NUMBER(" & CStr(NumberField_Length) & "," & CStr(NumberField_Precision) & ")"
+                        Case eDBMS.eSQLServerCompact : Return "DECIMAL(" & CStr(NumberField_Length) & "," & CStr(NumberField_Precision) & ")"
+                        Case eDBMS.eSQLServer : Return "DECIMAL(" & CStr(NumberField_Length) & "," & CStr(NumberField_Precision) & ")"
+                        Case eDBMS.ePostGreSQL : Return "DECIMAL(" & CStr(NumberField_Length) & "," & CStr(NumberField_Precision) & ")"
+                        Case eDBMS.eMySQL : Return "DECIMAL(" & CStr(NumberField_Length) & "," & CStr(NumberField_Precision) & ")"
+                        Case eDBMS.eSQLite : Return "REAL"
                     End Select
                 ' System.Object stands for binary data and is the target of LONGBINARY above.
                 Case "system.object"
                     Select Case DBMS
-                        Case eDBMS.MSAccess : Return "LONGBINARY"
-                        Case eDBMS.Oracle : Return "BLOB"
-                        Case eDBMS.MSSQLCE : Return "IMAGE"
-                        Case eDBMS.MSSQL : Return "IMAGE"
-                        Case eDBMS.PostgreSQL : Return "BYTEA"
-                        Case eDBMS.MySQL : Return "BLOB"
-                        Case eDBMS.SQLite : Return "BLOB"
+                        Case eDBMS.eAccess : Return "LONGBINARY"
+                        Case eDBMS.eOracle : Return "BLOB"
+                        Case eDBMS.eSQLServerCompact : Return "IMAGE"
+                        Case eDBMS.eSQLServer : Return "IMAGE"
+                        Case eDBMS.ePostGreSQL : Return "BYTEA"
+                        Case eDBMS.eMySQL : Return "BLOB"
+                        Case eDBMS.eSQLite : Return "BLOB"
                     End Select
 
                 Case Else 'Standardtyp:String <=> PostgreSQL: Standarltyp TEXT
-                    If DBMS = eDBMS.MSAccess Then
+                    If DBMS = eDBMS.eAccess Then
                         ' Access TEXT holds at most 255 characters. For example, 500 becomes 0 and
                         ' yields MEMO below.
                         If TextField_Length > 255 Then TextField_Length = 0 'Entspricht der Minimallänge des Memofeldes
                     End If
 
                     If TextField_UseUniCodeText Then
-                        If DBMS = eDBMS.Oracle Then
+                        If DBMS = eDBMS.eOracle Then
                             ' Example: on Oracle with Unicode, length 0 and Oracle_MemoAsCLOB
                             ' False, the length becomes 4000 here and is clamped to 2000 below,
                             ' giving NVARCHAR2(2000).
@@ -412,32 +412,32 @@ Namespace Components
                             ' UNICODE Typen: Memo, CLOB, NTEXT, NVARCHAR(MAX), TEXT
                             '-----------------------------------------------------------------------------------------------------------
                             Select Case DBMS
-                                Case eDBMS.MSAccess : Return "MEMO"
-                                Case eDBMS.Oracle : Return "CLOB"
-                                Case eDBMS.MSSQLCE : Return "NTEXT"
-                                Case eDBMS.MSSQL : Return "NVARCHAR(MAX)"
-                                Case eDBMS.PostgreSQL : Return "TEXT"
-                                Case eDBMS.MySQL : Return "TEXT"
-                                Case eDBMS.SQLite : Return "TEXT"
+                                Case eDBMS.eAccess : Return "MEMO"
+                                Case eDBMS.eOracle : Return "CLOB"
+                                Case eDBMS.eSQLServerCompact : Return "NTEXT"
+                                Case eDBMS.eSQLServer : Return "NVARCHAR(MAX)"
+                                Case eDBMS.ePostGreSQL : Return "TEXT"
+                                Case eDBMS.eMySQL : Return "TEXT"
+                                Case eDBMS.eSQLite : Return "TEXT"
                             End Select
                         Else
                             Select Case DBMS
-                                Case eDBMS.MSAccess : Return "TEXT(" & CStr(TextField_Length) & ")"
-                                Case eDBMS.Oracle
+                                Case eDBMS.eAccess : Return "TEXT(" & CStr(TextField_Length) & ")"
+                                Case eDBMS.eOracle
                                     ' Unicode Oracle columns are capped at 2000 and non-Unicode
                                     ' ones at 4000 below. The other engines take the length as
                                     ' given.
                                     If TextField_Length > 2000 Then TextField_Length = 2000
                                     Return "NVARCHAR2(" & CStr(TextField_Length) & ")"
-                                Case eDBMS.MSSQLCE : Return "NVARCHAR(" & CStr(TextField_Length) & ")"
-                                Case eDBMS.MSSQL : Return "NVARCHAR(" & CStr(TextField_Length) & ")"
-                                Case eDBMS.PostgreSQL : Return "CHARACTER VARYING(" & CStr(TextField_Length) & ")"
-                                Case eDBMS.MySQL : Return "VARCHAR(" & CStr(TextField_Length) & ")"
-                                Case eDBMS.SQLite : Return "TEXT(" & CStr(TextField_Length) & ")"
+                                Case eDBMS.eSQLServerCompact : Return "NVARCHAR(" & CStr(TextField_Length) & ")"
+                                Case eDBMS.eSQLServer : Return "NVARCHAR(" & CStr(TextField_Length) & ")"
+                                Case eDBMS.ePostGreSQL : Return "CHARACTER VARYING(" & CStr(TextField_Length) & ")"
+                                Case eDBMS.eMySQL : Return "VARCHAR(" & CStr(TextField_Length) & ")"
+                                Case eDBMS.eSQLite : Return "TEXT(" & CStr(TextField_Length) & ")"
                             End Select
                         End If
                     Else
-                        If DBMS = eDBMS.Oracle Then
+                        If DBMS = eDBMS.eOracle Then
                             If TextField_Length = 0 AndAlso Oracle_MemoAsCLOB = False Then TextField_Length = 4000
                         End If
 
@@ -446,26 +446,26 @@ Namespace Components
                             ' Typen: Memo, CLOB, NTEXT, VARCHAR(MAX), TEXT
                             '-----------------------------------------------------------------------------------------------------------
                             Select Case DBMS
-                                Case eDBMS.MSAccess : Return "MEMO"
-                                Case eDBMS.Oracle : Return "CLOB"
-                                Case eDBMS.MSSQLCE : Return "NTEXT"
-                                Case eDBMS.MSSQL : Return "VARCHAR(MAX)"
-                                Case eDBMS.PostgreSQL : Return "TEXT"
-                                Case eDBMS.MySQL : Return "TEXT"
-                                Case eDBMS.SQLite : Return "TEXT"
+                                Case eDBMS.eAccess : Return "MEMO"
+                                Case eDBMS.eOracle : Return "CLOB"
+                                Case eDBMS.eSQLServerCompact : Return "NTEXT"
+                                Case eDBMS.eSQLServer : Return "VARCHAR(MAX)"
+                                Case eDBMS.ePostGreSQL : Return "TEXT"
+                                Case eDBMS.eMySQL : Return "TEXT"
+                                Case eDBMS.eSQLite : Return "TEXT"
                             End Select
                         Else
                             Select Case DBMS
-                                Case eDBMS.MSAccess : Return "TEXT(" & CStr(TextField_Length) & ")"
-                                Case eDBMS.Oracle
+                                Case eDBMS.eAccess : Return "TEXT(" & CStr(TextField_Length) & ")"
+                                Case eDBMS.eOracle
                                     If TextField_Length > 4000 Then TextField_Length = 4000
                                     Return "VARCHAR2(" & CStr(TextField_Length) & " CHAR)"
                                 ' SQL CE gets NVARCHAR and NTEXT even without the Unicode flag.
-                                Case eDBMS.MSSQLCE : Return "NVARCHAR(" & CStr(TextField_Length) & ")"
-                                Case eDBMS.MSSQL : Return "VARCHAR(" & CStr(TextField_Length) & ")"
-                                Case eDBMS.PostgreSQL : Return "CHARACTER VARYING(" & CStr(TextField_Length) & ")"
-                                Case eDBMS.MySQL : Return "VARCHAR(" & CStr(TextField_Length) & ")"
-                                Case eDBMS.SQLite : Return "TEXT(" & CStr(TextField_Length) & ")"
+                                Case eDBMS.eSQLServerCompact : Return "NVARCHAR(" & CStr(TextField_Length) & ")"
+                                Case eDBMS.eSQLServer : Return "VARCHAR(" & CStr(TextField_Length) & ")"
+                                Case eDBMS.ePostGreSQL : Return "CHARACTER VARYING(" & CStr(TextField_Length) & ")"
+                                Case eDBMS.eMySQL : Return "VARCHAR(" & CStr(TextField_Length) & ")"
+                                Case eDBMS.eSQLite : Return "TEXT(" & CStr(TextField_Length) & ")"
                             End Select
                         End If
                     End If

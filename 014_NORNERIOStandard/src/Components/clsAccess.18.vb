@@ -97,7 +97,7 @@ Partial Public Class clsAccess
             Dim Fields As Collection = GetAllFieldNames(OleDbConnection, TableName, Nothing)
             Dim sqlcommand As Text.StringBuilder = New Text.StringBuilder
 
-            If nDBMS = eDBMS.Access Then
+            If nDBMS = eDBMS.eAccess Then
                 sqlcommand.Append("INSERT INTO " & GetSchemaName(OleDbConnection, "", oleDbTransaction) & "." & TableName & " (")
             Else
                 sqlcommand.Append("INSERT INTO " & TableName & " (")
@@ -149,7 +149,7 @@ Partial Public Class clsAccess
             Next
 
             'Bei Access muess in der FROM Klausel auch auf das Schema eingegangen werden
-            If nDBMS = eDBMS.Access Then
+            If nDBMS = eDBMS.eAccess Then
                 sqlcommand.Append(" FROM " & GetSchemaName(OleDbConnection, "", oleDbTransaction) & "." & TableName & " WHERE " & Criteria)
             Else
                 sqlcommand.Append(" FROM " & TableName & " WHERE " & Criteria)
@@ -640,11 +640,11 @@ Partial Public Class clsAccess
         FilePut(1, BuffArray)
 
         Select Case UDLType
-            Case eUDLType.Access
+            Case eUDLType.eAccess
                 sContent = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & DataSource & ";Persist Security Info=False"
-            Case eUDLType.ODBC
+            Case eUDLType.eODBC
                 sContent = "Provider=MSDASQL.1;Persist Security Info=False;Data Source=" & DataSource
-            Case eUDLType.MSSQL
+            Case eUDLType.eSQLServer
                 If IntegratedSecurity Then
                     sContent = "Provider=SQLOLEDB.1;Integrated Security=SSPI;Persist Security Info=False;Initial Catalog=" & InitialCatalog & ";Data Source=" & DataSource
                 Else
@@ -680,12 +680,12 @@ Partial Public Class clsAccess
             Dim nDBMS As eDBMS = DBMS(OleDbConnection)
 
             Select Case nDBMS
-                Case eDBMS.Firebird
+                Case DBMSOther.Firebird
                     Dim IndexName As String = "Idx_PK_" & FieldName
                     IndexName = IndexName.Replace(",", "_")
 
                     Execute(OleDbConnection, "CREATE INDEX " & IndexName & " ON " & TableName & "(" & FieldName & ") WITH PRIMARY", nCommandTimeout, OleDbTransaction, True)
-                Case eDBMS.MSSQL, eDBMS.Access
+                Case eDBMS.eSQLServer, eDBMS.eAccess
                     Execute(OleDbConnection, "ALTER TABLE " & TableName & " ADD PRIMARY KEY (" & FieldName & ")", nCommandTimeout, OleDbTransaction, True)
                 Case Else
                     Throw New NotImplementedException("Dieses Datenbanksystem wird nicht unterstützt.")

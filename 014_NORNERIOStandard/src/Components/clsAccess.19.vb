@@ -17,6 +17,7 @@ Imports DbfTypes = dBASE.NET.DataTypes.Types
 
 Namespace Components
 Partial Public Class clsAccess
+    Implements NORNERIO.Standard.BaseClasses.Interfaces.IDbAccess
 
 #Region "Datenbank anlegen"
 
@@ -29,7 +30,7 @@ Partial Public Class clsAccess
         End If
 
         'SQL-Server Compact
-        If FileName.ToLower().Contains(".sdf") OrElse FileName.ToLower().Contains(".mbce") OrElse DBMS = eDBMS.MSSQLCE Then
+        If FileName.ToLower().Contains(".sdf") OrElse FileName.ToLower().Contains(".mbce") OrElse DBMS = eDBMS.eSQLServerCompact Then
             If clsGlobalFunctions.IsOnNetworkDrive(FileName) Then
                 Throw New Exception("MBCE-Datenbanken können nicht auf Netzlaufwerken angelegt werden. Bitte verwenden Sie ein lokales Laufwerk.")
             End If
@@ -55,7 +56,7 @@ Partial Public Class clsAccess
         End If
 
         'dBase Datei
-        If FileName.ToLower().Contains(".dbf") OrElse DBMS = eDBMS.dBase OrElse DBMS = eDBMS.DBF Then
+        If FileName.ToLower().Contains(".dbf") OrElse DBMS = eDBMS.eDBase OrElse DBMS = eDBMS.eDBF Then
             ' Code page 1252 is the encoding the dBase writer uses for text. The file is written
             ' without any fields or records.
             Dim myDbf = New dBASE.NET.Dbf(System.Text.Encoding.GetEncoding(1252))
@@ -67,7 +68,7 @@ Partial Public Class clsAccess
         End If
 
         'MS Access
-        If FileName.ToLower().Contains(".mdb") OrElse FileName.ToLower().Contains(".mbcs") OrElse DBMS = eDBMS.access Then
+        If FileName.ToLower().Contains(".mdb") OrElse FileName.ToLower().Contains(".mbcs") OrElse DBMS = eDBMS.eAccess Then
             ' The password is trimmed only for this choice and for the connection checks below. A
             ' password of blanks gets the unprotected template, while Case Else hands the
             ' untrimmed text to ADOX.
@@ -135,9 +136,9 @@ Partial Public Class clsAccess
 
 
             Select Case retVal
-                Case eDBMS.access
+                Case eDBMS.eAccess
                     Return False
-                Case eDBMS.MSSQLSERVER
+                Case eDBMS.eSQLServer
 
                     ' TableName is matched against sys.tables.name, so it must be the bare table
                     ' name; a schema-qualified or bracketed name finds no rows and the call still
@@ -182,9 +183,9 @@ Partial Public Class clsAccess
             Dim retVal As eDBMS = Me.DBMS(conn)
 
             Select Case retVal
-                Case eDBMS.access
+                Case eDBMS.eAccess
                     Return False
-                Case eDBMS.MSSQLSERVER
+                Case eDBMS.eSQLServer
                     Dim SQL As String
                     ' TriggerName and TableName go into the statement unchanged, so callers pass
                     ' them already valid as T-SQL names, bracketed where needed.
@@ -235,9 +236,9 @@ Partial Public Class clsAccess
             Dim retVal As eDBMS = Me.DBMS(conn)
 
             Select Case retVal
-                Case eDBMS.access
+                Case eDBMS.eAccess
                     Return False
-                Case eDBMS.MSSQLSERVER
+                Case eDBMS.eSQLServer
 
                     Dim SQL As String = "SELECT i.name FROM SYS.INDEXES AS i WITH (NOLOCK)" &
                                         " INNER JOIN SYS.TABLES AS t WITH (NOLOCK) ON i.[object_id] = t.[object_id]" &
@@ -316,9 +317,9 @@ Partial Public Class clsAccess
             Dim retVal As eDBMS = Me.DBMS(conn)
 
             Select Case retVal
-                Case eDBMS.access
+                Case eDBMS.eAccess
                     Return False
-                Case eDBMS.MSSQLSERVER
+                Case eDBMS.eSQLServer
                     Dim SQL As String
                     SQL = "DISABLE TRIGGER " & TriggerName & " ON " & TableName
                     Me.Execute(conn, SQL, nCommandTimeout, transaction1, True)
@@ -540,7 +541,7 @@ Partial Public Class clsAccess
             ' Only the PostgreSQL branch passes FilterExpression through this call. It runs before
             ' the WHERE clause is built, so the statement uses FilterExpression as it stands
             ' afterwards.
-            UpdateQueryForDBMS_ISNULL(FilterExpression, eDBMS.POSTGRESQL)
+            UpdateQueryForDBMS_ISNULL(FilterExpression, eDBMS.ePostGreSQL)
 
             If FilterExpression <> "" Then
                 command.CommandText = "UPDATE " & TableName & " SET " & BinaryColumn & "=@BinValue " & UpdateZusatz & "  WHERE " & FilterExpression

@@ -429,7 +429,7 @@ Partial Public Class clsAccess
 			enmDBMS = DBMS(oConnection)
 			If oConnection.State = ConnectionState.Closed Then oConnection.Open()
 
-			If enmDBMS = eDBMS.SQLServer Then
+			If enmDBMS = eDBMS.eSQLServer Then
 				' DefaultValue is inserted as a raw SQL expression, so text needs its own quotes,
 				' e.g. "'N'" or "0". The constraint name follows DEFAULT_<table>_<field>, e.g.
 				' DEFAULT_Kunde_Status.
@@ -444,7 +444,7 @@ Partial Public Class clsAccess
 			enmDBMS = DBMS(oConnection)
 			If oConnection.State = ConnectionState.Closed Then oConnection.Open()
 
-			If enmDBMS = eDBMS.SQLServer Then
+			If enmDBMS = eDBMS.eSQLServer Then
 				sSQL = "ALTER TABLE " & TableName & " ADD CONSTRAINT DEFAULT_" & TableName & "_" & FieldName & " DEFAULT " & DefaultValue & " FOR " & FieldName
 				Return Execute(Connection, sSQL, nCommandTimeout, Transaction, True)
 			End If

@@ -62,12 +62,12 @@ Partial Public Class clsAccess
                     End If
 
                     Select Case DBMS(oConnection)
-                        Case Enums.eDBMS.SQL_Server
+                        Case Enums.eDBMS.eSQLServer
                             SQL.Append("UPDATE ")
                             If MaxRowsPerQuery > 0 Then SQL.Append("TOP (" & MaxRowsPerQuery & ") ")
                             SQL.Append(TableName & " SET " & FieldName & "=" & FieldValue & " ")
                             If Criteria.Trim <> "" Then SQL.Append("WHERE (" & Criteria & ") ")
-                        Case Enums.eDBMS.Oracle
+                        Case Enums.eDBMS.eOracle
                             SQL.Append("UPDATE ")
                             SQL.Append(TableName & " SET " & FieldName & "=" & FieldValue & " ")
 
@@ -344,7 +344,7 @@ Partial Public Class clsAccess
                         End With
                     End If
 
-                    UpdateQueryForDBMS_ISNULL(Criteria, Enums.eDBMS.Postgres_Npgsql)
+                    UpdateQueryForDBMS_ISNULL(Criteria, Enums.eDBMS.ePostGreSQL)
 
                     SQL.Append("UPDATE ")
                     SQL.Append(TableName & " SET " & FieldName & "=" & FieldValue & " WHERE ctid IN (")
@@ -553,7 +553,7 @@ Partial Public Class clsAccess
             If oConnection.State <> ConnectionState.Open Then oConnection.Open()
 
             Select Case DBMS(oConnection)
-                Case Enums.eDBMS.Access, Enums.eDBMS.SQL_Server
+                Case Enums.eDBMS.eAccess, Enums.eDBMS.eSQLServer
 
                     Dim SQL As String = "ALTER TABLE " & TableName & " ALTER COLUMN " & FieldName & " " & DataType
                     Dim CreateTableSet As Integer = Execute(oConnection, SQL, nCommandTimeout, oTransaction, False)
@@ -561,7 +561,7 @@ Partial Public Class clsAccess
 
                     Return True
 
-                Case Enums.eDBMS.Oracle
+                Case Enums.eDBMS.eOracle
                     Dim SQL As String = "ALTER TABLE " & TableName & " MODIFY " & FieldName & " " & DataType
                     Dim CreateTableSet As Integer = Execute(oConnection, SQL, nCommandTimeout, oTransaction, False)
                     If CreateTableSet < 0 Then Return False
@@ -671,7 +671,7 @@ Partial Public Class clsAccess
             If oConnection.State <> ConnectionState.Open Then oConnection.Open()
 
             Select Case DBMS(oConnection)
-                Case Enums.eDBMS.SQL_Server
+                Case Enums.eDBMS.eSQLServer
 
                     Dim SQL As String = "SELECT c.name AS Name FROM sys.default_constraints c WITH (NOLOCK) " & _
                                         "INNER JOIN SYS.TABLES AS t WITH (NOLOCK) ON c.parent_object_id = t.object_id " & _
@@ -690,7 +690,7 @@ Partial Public Class clsAccess
 
                     Return True
 
-                Case Enums.eDBMS.Oracle
+                Case Enums.eDBMS.eOracle
 
                     If DefaultValue.Trim.ToUpper = "GETDATE()" Then DefaultValue = "SYSDATE"
 
@@ -699,7 +699,7 @@ Partial Public Class clsAccess
 
                     Return True
 
-                Case Enums.eDBMS.Access
+                Case Enums.eDBMS.eAccess
 
                     If DefaultValue.Trim.ToUpper = "GETDATE()" Then DefaultValue = "Now ()"
 

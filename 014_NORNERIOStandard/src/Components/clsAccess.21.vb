@@ -82,7 +82,7 @@ Partial Public Class clsAccess
             If rstResult.Tables.Count = 0 Then Return oResultList
             ' NULL values come back as the text "failed", so a NULL row and a stored value
             ' "failed" cannot be told apart in the list.
-            oResultList = (From row As DataRow In rstResult.Tables(0) Select clsGlobalFunctions.NZ(row(FieldName), "failed")).ToList()
+            oResultList = (From row As DataRow In rstResult.Tables(0) Select CStr(clsGlobalFunctions.NZ(row(FieldName), "failed"))).ToList()
 
 
         ElseIf TypeOf Connection Is SqlClient.SqlConnection Then
@@ -96,7 +96,7 @@ Partial Public Class clsAccess
             End If
             If rstResult Is Nothing Then Return oResultList
             If rstResult.Tables.Count = 0 Then Return oResultList
-            oResultList = (From row As DataRow In rstResult.Tables(0) Select clsGlobalFunctions.NZ(row(FieldName), "failed")).ToList()
+            oResultList = (From row As DataRow In rstResult.Tables(0) Select CStr(clsGlobalFunctions.NZ(row(FieldName), "failed"))).ToList()
         ElseIf TypeOf Connection Is SqlServerCe.SqlCeConnection Then
             Dim cn As SqlServerCe.SqlCeConnection = TryCast(Connection, SqlServerCe.SqlCeConnection)
             Dim trans As SqlServerCe.SqlCeTransaction = TryCast(Transaction, SqlServerCe.SqlCeTransaction)
@@ -128,7 +128,7 @@ Partial Public Class clsAccess
             End If
             If rstResult Is Nothing Then Return oResultList
             If rstResult.Tables.Count = 0 Then Return oResultList
-            oResultList = (From row As DataRow In rstResult.Tables(0) Select clsGlobalFunctions.NZ(row(FieldName), "failed")).ToList()
+            oResultList = (From row As DataRow In rstResult.Tables(0) Select CStr(clsGlobalFunctions.NZ(row(FieldName), "failed"))).ToList()
 
         ElseIf TypeOf Connection Is MySql.Data.MySqlClient.MySqlConnection Then
             Throw New NotImplementedException
@@ -144,7 +144,7 @@ Partial Public Class clsAccess
             End If
             If rstResult Is Nothing Then Return oResultList
             If rstResult.Tables.Count = 0 Then Return oResultList
-            oResultList = (From row As DataRow In rstResult.Tables(0) Select clsGlobalFunctions.NZ(row(FieldName), "failed")).ToList()
+            oResultList = (From row As DataRow In rstResult.Tables(0) Select CStr(clsGlobalFunctions.NZ(row(FieldName), "failed"))).ToList()
 
         ElseIf TypeOf Connection Is SQLite.SQLiteConnection Then
             Throw New NotImplementedException
@@ -178,7 +178,7 @@ Partial Public Class clsAccess
             If rstResult.Tables.Count = 0 Then Return oResultList
             ' There is no DISTINCT in this method, so each row gives one entry and duplicates are
             ' kept. NULL values become "failed".
-            oResultList = (From row As DataRow In rstResult.Tables(0) Select clsGlobalFunctions.NZ(row(GUIDFieldName), "failed")).ToList()
+            oResultList = (From row As DataRow In rstResult.Tables(0) Select CStr(clsGlobalFunctions.NZ(row(GUIDFieldName), "failed"))).ToList()
 
         ElseIf TypeOf Connection Is SqlClient.SqlConnection Then
             Dim cn As SqlClient.SqlConnection = TryCast(Connection, SqlClient.SqlConnection)
@@ -190,7 +190,7 @@ Partial Public Class clsAccess
 
             If rstResult Is Nothing Then Return oResultList
             If rstResult.Tables.Count = 0 Then Return oResultList
-            oResultList = (From row As DataRow In rstResult.Tables(0) Select clsGlobalFunctions.NZ(row(GUIDFieldName), "failed")).ToList()
+            oResultList = (From row As DataRow In rstResult.Tables(0) Select CStr(clsGlobalFunctions.NZ(row(GUIDFieldName), "failed"))).ToList()
 
         ElseIf TypeOf Connection Is SqlServerCe.SqlCeConnection Then
             Dim cn As SqlServerCe.SqlCeConnection = TryCast(Connection, SqlServerCe.SqlCeConnection)
@@ -215,7 +215,7 @@ Partial Public Class clsAccess
             rstResult = GetDataSet(cn, "SELECT UPPER(" & GUIDFieldName & ") AS " & GUIDFieldName & " FROM " & TableName, 0, False, trans, True, 0)
             If rstResult Is Nothing Then Return oResultList
             If rstResult.Tables.Count = 0 Then Return oResultList
-            oResultList = (From row As DataRow In rstResult.Tables(0) Select clsGlobalFunctions.NZ(row(GUIDFieldName), "failed")).ToList()
+            oResultList = (From row As DataRow In rstResult.Tables(0) Select CStr(clsGlobalFunctions.NZ(row(GUIDFieldName), "failed"))).ToList()
 
         ElseIf TypeOf Connection Is MySql.Data.MySqlClient.MySqlConnection Then
             Throw New NotImplementedException
@@ -229,7 +229,7 @@ Partial Public Class clsAccess
             rstResult = GetDataSet(cn, "SELECT '{' || UPPER(CAST(" & GUIDFieldName & " AS varchar(36))) || '}' AS " & GUIDFieldName & " FROM " & TableName, 0, False, trans, True, 0)
             If rstResult Is Nothing Then Return oResultList
             If rstResult.Tables.Count = 0 Then Return oResultList
-            oResultList = (From row As DataRow In rstResult.Tables(0) Select clsGlobalFunctions.NZ(row(GUIDFieldName), "failed")).ToList()
+            oResultList = (From row As DataRow In rstResult.Tables(0) Select CStr(clsGlobalFunctions.NZ(row(GUIDFieldName), "failed"))).ToList()
 
         ElseIf TypeOf Connection Is SQLite.SQLiteConnection Then
             Throw New NotImplementedException
@@ -262,7 +262,7 @@ Partial Public Class clsAccess
             ' An OleDb connection to any DBMS other than the Access versions or Oracle10 gives an
             ' empty collection, not Nothing.
             Select Case nDBMS
-                Case eDBMS.Access2000, eDBMS.Access2003, eDBMS.Access2007ACE
+                Case eDBMS.eAccess, eDBMS.eAccess, eDBMS.eAccess
                     'Für die Ermittlung der Tabellen Namen wird die Schema Methode verwendet. Dataset ist aus mir nicht bekannten Gründen zu langsam.
                     dtTable = cnn.GetSchema("Tables")
 
@@ -280,7 +280,7 @@ Partial Public Class clsAccess
                         oResultCollection.Add(kvp)
                     Next
 
-                Case eDBMS.Oracle10
+                Case eDBMS.eOracle
                     'Für die Ermittlung der Tabellen Namen mit OELDB wird die Schema Methode verwendet. Dataset ist aus mir nicht bekannten Gründen zu langsam.
                     SchemaName = GetSchemaName(cnn, "", Trans)
                     ' The owner is upper-cased to match how Oracle stores unquoted names. Single
@@ -451,7 +451,7 @@ Partial Public Class clsAccess
             If cnn.State = ConnectionState.Closed Then cnn.Open()
             ' Only the PostgreSQL branch passes the statement through UpdateQueryForDBMS_ISNULL,
             ' and it does so before the command is built from sSQL.
-            UpdateQueryForDBMS_ISNULL(sSQL, eDBMS.PostgreSQL)
+            UpdateQueryForDBMS_ISNULL(sSQL, eDBMS.ePostGreSQL)
             Dim cmd As Npgsql.NpgsqlCommand
             If Transaction Is Nothing Then
                 cmd = New Npgsql.NpgsqlCommand(sSQL, cnn)

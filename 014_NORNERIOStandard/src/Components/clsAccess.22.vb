@@ -261,7 +261,7 @@ Namespace Components
     End If
     ' sSQL is rewritten in place. The rewritten text is what runs, what is attached to exceptions,
     ' and what the alias search below scans.
-    UpdateQueryForDBMS_ISNULL(sSQL, eDBMS.eDBMS_PostgreSQL)
+    UpdateQueryForDBMS_ISNULL(sSQL, eDBMS.ePostGreSQL)
     Using cm As New Npgsql.NpgsqlCommand(sSQL, cn)
      If co IsNot Nothing Then
       cm.Transaction = co
@@ -398,7 +398,7 @@ Namespace Components
   ''' </summary>
   Public Sub UpdateQueryForDBMS_ISNULL(ByRef QueryText As String, ByVal nDMBS As eDBMS)
    Select Case nDMBS
-    Case eDBMS.eDBMS_PostgreSQL
+    Case eDBMS.ePostGreSQL
      QueryText = Replace(QueryText, " LIKE ", " ILIKE ", 1, -1, CompareMethod.Text)
      QueryText = Replace(QueryText, "ISNULL(", " COALESCE( ", 1, -1, CompareMethod.Text)
 
@@ -531,7 +531,7 @@ Namespace Components
      cn.Open()
     End If
     Select Case nDBMS
-     Case eDBMS.eDBMS_Access, eDBMS.eDBMS_SQLite, eDBMS.eDBMS_Firebird
+     Case eDBMS.eAccess, eDBMS.eSQLite, DBMSOther.Firebird
       ' GetSchema returns columns of all tables; they are filtered here by name,
       ' case-insensitively and without a schema filter.
       DT = cn.GetSchema("Columns")
@@ -544,7 +544,7 @@ Namespace Components
       End If
       DT?.Dispose()
 
-     Case eDBMS.eDBMS_Oracle
+     Case eDBMS.eOracle
       sSchema = GetSchemaName(Connection, "", co)
       DT = cn.GetSchema("Columns")
       If DT IsNot Nothing Then

@@ -30,9 +30,9 @@ Partial Public Class clsAccess
             Dim oConn As OleDb.OleDbConnection = CType(Connection, OleDb.OleDbConnection)
             Dim oTran As OleDb.OleDbTransaction = CType(Transaction, OleDb.OleDbTransaction)
             Select Case DBMS(oConn)
-                Case Enums.eDBMS.DBMS_ACCESS, Enums.eDBMS.DBMS_DBASE
+                Case Enums.eDBMS.eAccess, Enums.eDBMS.eDBase
                     sResult = ""
-                Case Enums.eDBMS.DBMS_SQLSERVER
+                Case Enums.eDBMS.eSQLServer
                     ' Without a table name no lookup is done, and the result is "".
                     If sTable <> "" Then
                         If oConn.State <> ConnectionState.Open Then oConn.Open()
@@ -50,12 +50,12 @@ Partial Public Class clsAccess
                         Next
                     End If
                     Exit Select
-                Case Enums.eDBMS.DBMS_ORACLE
+                Case Enums.eDBMS.eOracle
                     ' This returns the session's current schema, not the owner of sTable; the
                     ' table name is ignored for Oracle.
                     sSQL = "SELECT sys_context('userenv', 'current_schema') FROM DUAL"
                     sResult = ExecuteScalar(oConn, sSQL, 0, oTran, True).ToString
-                Case Enums.eDBMS.DBMS_POSTGRES
+                Case Enums.eDBMS.ePostGreSQL
                     sSQL = "SELECT current_schema()"
                     sResult = ExecuteScalar(oConn, sSQL, 0, oTran, True).ToString
             End Select
@@ -119,13 +119,13 @@ Partial Public Class clsAccess
             ' The connection is opened only when Closed, and it stays open after the call.
             If oConn.State = ConnectionState.Closed Then oConn.Open()
             Select Case DBMS(oConn)
-                Case Enums.eDBMS.DBMS_ACCESS
+                Case Enums.eDBMS.eAccess
                     oInfo.DataBaseVersion = oConn.ServerVersion
                     oInfo.DataBaseManagementsystem = "Microsoft Access (Jet)"
-                Case Enums.eDBMS.DBMS_DBASE
+                Case Enums.eDBMS.eDBase
                     oInfo.DataBaseVersion = oConn.ServerVersion
                     oInfo.DataBaseManagementsystem = "DBase"
-                Case Enums.eDBMS.DBMS_SQLSERVER
+                Case Enums.eDBMS.eSQLServer
                     ' GetDatabaseSize returns a new structure, so it has to run before the other
                     ' fields are set, or it would overwrite them.
                     oInfo = GetDatabaseSize(oConn)
@@ -134,7 +134,7 @@ Partial Public Class clsAccess
                     oInfo.DataBaseName = oConn.Database
                     oInfo.DataBaseServerName = NZ(ExecuteScalar(oConn, "SELECT SERVERPROPERTY('MachineName')", 0, oTran, True), "").ToString
                     oInfo.DataBaseInstanceName = NZ(ExecuteScalar(oConn, "SELECT SERVERPROPERTY('InstanceName')", 0, oTran, True), "").ToString
-                Case Enums.eDBMS.DBMS_ORACLE
+                Case Enums.eDBMS.eOracle
                     oInfo.DataBaseVersion = oConn.ServerVersion
                     oInfo.DataBaseManagementsystem = "Oracle"
                     oInfo.DataBaseName = oConn.Database
@@ -408,6 +408,7 @@ Partial Public Class clsAccess
     ''' Every field is display text. A field the current DBMS branch does not fill stays Nothing.
     ''' </summary>
     Public Structure DataBaseInfos
+        Public DBMS As Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS
         ''' <summary>
         ''' For SQLServer the current Servername
         ''' </summary>

@@ -60,7 +60,7 @@ Partial Public Class clsAccess
 
                 ' The match is on table name only and ignores case, so same-named tables in
                 ' several schemas all add their columns.
-                Case Enums.eDBMS.MSBase, Enums.eDBMS.SqlSrv, Enums.eDBMS.SQLite
+                Case Enums.eDBMS.eAccess, Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLite
 
                     tb = conn.GetSchema("Columns")
 
@@ -87,7 +87,7 @@ Partial Public Class clsAccess
                 ' Oracle reached through OleDb is filtered by table and schema, both upper-cased.
                 ' This matches Oracle's storage of unquoted names, so a quoted mixed-case name
                 ' will not match.
-                Case Enums.eDBMS.Oracle
+                Case Enums.eDBMS.eOracle
 
                     ' ---------------------------------------
                     ' Oracle
@@ -279,7 +279,7 @@ Partial Public Class clsAccess
             Dim oDBMS As Enums.eDBMS = DBMS(conn)
 
             Select Case oDBMS
-                Case Enums.eDBMS.SqlSrv ' SQLSRV
+                Case Enums.eDBMS.eSQLServer ' SQLSRV
                     sSQL = "SELECT k.name AS CONSTRAINT_NAME FROM sys.key_constraints AS k join sys.tables AS t ON t.object_id = k.parent_object_id WHERE k.type='PK' AND t.name='" & Replace(TableName, "'", "''") & "'"
                     DataSet = GetDataSet(conn, sSQL, nCommandTimeout, False, Trans, True, 0)
                     If DataSet Is Nothing Then Return Keys
@@ -290,7 +290,7 @@ Partial Public Class clsAccess
                     DataSet.Dispose() : DataSet = Nothing
                     Return Keys
 
-                Case Enums.eDBMS.MSBase
+                Case Enums.eDBMS.eAccess
                     ' The columns are read by position in the OLE DB INDEXES rowset: 2 is
                     ' TABLE_NAME, 5 is INDEX_NAME and 6 is PRIMARY_KEY. The rowset has one row per
                     ' index column, so a compound key repeats its index name, and the Contains
@@ -305,7 +305,7 @@ Partial Public Class clsAccess
                     Next
                     Return Keys
 
-                Case Enums.eDBMS.Oracle
+                Case Enums.eDBMS.eOracle
                     ' The outer join with user_cons_columns returns one row per key column, so a
                     ' compound key repeats the constraint name and the Contains check below
                     ' collapses it. user_constraints covers only the connected user's schema.
@@ -597,23 +597,23 @@ Partial Public Class clsAccess
     Public Function GetSystemTypeName(ByVal Type As Enums.eBasisDataTypes) As String
 
         Select Case Type
-            Case Enums.eBasisDataTypes.boolean ' Boolean
+            Case Enums.eBasisDataTypes.System_Boolean ' Boolean
                 Return "System.Boolean"
-            Case Enums.eBasisDataTypes.binary '  Byte()
+            Case Enums.eBasisDataTypes.System_Byte '  Byte()
                 Return "System.Byte"
-            Case Enums.eBasisDataTypes.dateTimeWithMillis ' System.DateTime
+            Case Enums.eBasisDataTypes.System_Datatime ' System.DateTime
                 Return "System.DateTime"
-            Case Enums.eBasisDataTypes.dateTime ' System.DateTime
+            Case Enums.eBasisDataTypes.System_Date ' System.DateTime
                 Return "System.Date"
-            Case Enums.eBasisDataTypes.floatingPoint '  System.Double
+            Case Enums.eBasisDataTypes.System_Double '  System.Double
                 Return "System.Double"
-            Case Enums.eBasisDataTypes.guid ' System.Guid 
+            Case Enums.eBasisDataTypes.System_GUID ' System.Guid 
                 Return "System.Guid"
-            Case Enums.eBasisDataTypes.integer ' System.Int32
+            Case Enums.eBasisDataTypes.System_Integer ' System.Int32
                 Return "System.Int32"
-            Case Enums.eBasisDataTypes.versionPOCO ' System.Object (POCO-Objekt)
+            Case Enums.eBasisDataTypes.System_Object ' System.Object (POCO-Objekt)
                 Return "System.Object"
-            Case Enums.eBasisDataTypes.stringType ' System.String
+            Case Enums.eBasisDataTypes.System_String ' System.String
                 Return "System.String"
             Case Else
                 Return "System.Object"
@@ -659,7 +659,7 @@ Partial Public Class clsAccess
             Dim eDBMS As Enums.eDBMS = DBMS(conn)
             Select Case eDBMS
 
-                Case Enums.eDBMS.SqlSrv
+                Case Enums.eDBMS.eSQLServer
                     Dim udl_data As New clsUDLData
                     udl_data.FromConnectionString(conn.ConnectionString.ToLower.Replace("file name=", "").Trim)
 
@@ -708,7 +708,7 @@ Partial Public Class clsAccess
 
             Select Case DBMS(m_oleDbConnection)
                 ' Other DBMS behind OleDb fall through to Nothing.
-                Case Enums.eDBMS.MSBase, Enums.eDBMS.SqlSrv, Enums.eDBMS.Oracle
+                Case Enums.eDBMS.eAccess, Enums.eDBMS.eSQLServer, Enums.eDBMS.eOracle
                     ' WHERE 1=0 matches no row, so only the column layout is fetched.
                     ds = GetDataSet(m_oleDbConnection, "SELECT * FROM " & TableName & " WHERE 1=0", nCommandTimeout, False, m_oleDbTransaction, True, 0)
                     If ds IsNot Nothing Then Return ds.Tables(0)

@@ -12,136 +12,10 @@ Namespace Components
 
     Partial Public Class clsAccess
 
-        Public Structure DataBaseInfos
-
-            Public DBMS As eDBMS
-            ''' <summary>
-            ''' Liefert die Datenbettecknologie
-            ''' </summary>
-            ''' <remarks></remarks>
-            Public DataBaseManagementsystem As String
-
-            ''' <summary>
-            ''' Liefert den Name der Datenbank
-            ''' </summary>
-            ''' <remarks></remarks>
-            Public DataBaseName As String
-
-            ''' <summary>
-            ''' Liefert das Schema der Datenbank
-            ''' </summary>
-            ''' <remarks></remarks>
-            Public DataBaseSchema As String
-
-            ''' <summary>
-            ''' Liefert den Namen des Servers auf dem die Datenbank liegt
-            ''' </summary>
-            ''' <remarks></remarks>
-            Public DataBaseServerName As String
-
-            ''' <summary>
-            ''' Liefert den Namen der Instanz auf dem Server
-            ''' </summary>
-            ''' <remarks></remarks>
-            Public DataBaseInstanceName As String
-
-            ''' <summary>
-            ''' Liefert die Version des Servers
-            ''' </summary>
-            ''' <remarks></remarks>
-            Public DataBaseVersion As String
-
-            ''' <summary>
-            ''' Liefert die Größe der Datenbank
-            ''' </summary>
-            ''' <remarks></remarks>
-            Public DataBaseSize As String
-
-            ''' <summary>
-            ''' Liefert die nicht zugeteilte Größe der Datebank
-            ''' </summary>
-            ''' <remarks></remarks>
-            Public DataBaseSize_UnallocatedSpace As String
-
-            ''' <summary>
-            ''' Upper size limit of the database, kept as text like the other size fields.
-            ''' </summary>
-            Public DataBaseSize_Max As String
-
-            ''' <summary>
-            ''' Liefert die Größe der Logdatei der Datenbank
-            ''' </summary>
-            ''' <remarks></remarks>
-            Public LogFileSize As String
-
-            ''' <summary>
-            ''' Upper size limit of the log file, kept as text like LogFileSize.
-            ''' </summary>
-            Public LogFileSize_Max As String
-
-            ''' <summary>
-            ''' Liefert den Status der Datenbank
-            ''' </summary>
-            ''' <remarks></remarks>
-            Public DataBaseStatus As String
-
-            ''' <summary>
-            ''' Liefert die Indexe die neu erstellt werden müssen
-            ''' </summary>
-            ''' <remarks></remarks>
-            Public IndexesToRebuild As String
-
-            ''' <summary>
-            ''' Liefert den höchsten Wert der Fragmentierung
-            ''' </summary>
-            ''' <remarks></remarks>
-            Public IndexesMaxFragmentation As String
-
-            ''' <summary>
-            ''' Liefert die  die höchste Seitenzahl
-            ''' </summary>
-            ''' <remarks></remarks>
-            Public IndexesMaxPages As String
-
-            ''' <summary>
-            ''' Liefert die die höchste Extent speicherung
-            ''' </summary>
-            ''' <remarks></remarks>
-            Public IndexesMaxExtent As String
-
-        End Structure
 
         Public Delegate Sub HideSplashEventHandler()
 
-        ''' <summary>
-        ''' One index that needs rebuilding, with its fragmentation and page count.
-        ''' </summary>
-        Public Structure IndexesRebuildInfo
 
-            Public Schema As String
-
-            Public Index As String
-
-            Public Tabelle As String
-
-            Public Fragmentierung As Double
-
-            Public Seitenzahl As Integer
-
-            Public Owner As String
-
-        End Structure
-
-        ''' <summary>
-        ''' Npgsql type and length of a PostgreSQL column.
-        ''' </summary>
-        Public Structure PostgreSQLColumnInfo
-
-            Public DbType As NpgsqlTypes.NpgsqlDbType
-
-            Public FieldLength As Integer
-
-        End Structure
 
 #Region "Get Owner"
 
@@ -151,7 +25,7 @@ Namespace Components
             ' return, the same result as an unknown table.
             Select Case DBMS(Connection)
 
-                Case eDBMS.Oracle11
+                Case eDBMS.eOracle
 
                     ' Oracle stores unquoted table names in upper case, so the name is upper-cased
                     ' to match. Doubling single quotes keeps a quote in the name inside the string
@@ -295,7 +169,7 @@ Namespace Components
 
                 ' Only the PostgreSQL branch rewrites the query. It runs before the command is
                 ' built so that any change to sSQL reaches the server.
-                UpdateQueryForDBMS_ISNULL(sSQL, eDBMS.PostgreSQL)
+                UpdateQueryForDBMS_ISNULL(sSQL, eDBMS.ePostGreSQL)
 
                 Using MyCommand As New NpgsqlCommand(sSQL, MyConnection)
 

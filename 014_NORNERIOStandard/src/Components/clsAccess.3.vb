@@ -140,7 +140,7 @@ Partial Public Class clsAccess
             ' A closed connection is opened here and left open for the caller.
             If oCon.State = ConnectionState.Closed Then oCon.Open()
             Select Case DBMS(oCon)
-                Case eDBMS.Access, eDBMS.MSSqlServer
+                Case eDBMS.eAccess, eDBMS.eSQLServer
                     ' For Access and SQL Server over OleDb, the value is the CARDINALITY from the
                     ' provider's statistics schema, not a live count. The result is -1 when no row
                     ' matches the table.
@@ -156,7 +156,7 @@ Partial Public Class clsAccess
                     End If
 
                     Return -1
-                Case eDBMS.Oracle
+                Case eDBMS.eOracle
                     ' UCase uppercases the whole statement, including the table name literal, to
                     ' match the uppercase names in the Oracle dictionary. NUM_ROWS comes from
                     ' optimizer statistics, not a live count.
@@ -175,9 +175,9 @@ Partial Public Class clsAccess
                         Anzahl = DCount(Connection, "*", sTable, "", 0, Nothing, True)
                     End If
                     Return Anzahl
-                Case eDBMS.Paradox
+                Case DBMSOther.Paradox
 
-                Case eDBMS.dBase
+                Case eDBMS.eDBase
                     Return -1
             End Select
         ElseIf TypeOf Connection Is SqlClient.SqlConnection Then
@@ -260,21 +260,21 @@ Partial Public Class clsAccess
             Dim sSQL As String
 
             Select Case DBMS(oCon)
-                Case eDBMS.MSSqlServer
+                Case eDBMS.eSQLServer
                     If oCon.State = ConnectionState.Closed Then oCon.Open()
                     sSQL = "SELECT SERVERPROPERTY('productversion')"
                     ' NZ turns a NULL scalar into "".
                     Return clsGlobalFunctions.NZ(ExecuteScalar(Connection, sSQL, 0, Nothing, True), "").ToString
-                Case eDBMS.Access
+                Case eDBMS.eAccess
                     ' Access needs no query, so the connection is not opened here.
                     Return oCon.ServerVersion
-                Case eDBMS.Oracle
+                Case eDBMS.eOracle
                     If oCon.State = ConnectionState.Closed Then oCon.Open()
                     sSQL = "SELECT Version FROM product_component_version WHERE Product LIKE 'Oracle%'"
                     Return clsGlobalFunctions.NZ(ExecuteScalar(Connection, sSQL, 0, Nothing, True), "").ToString
-                Case eDBMS.Paradox
+                Case DBMSOther.Paradox
 
-                Case eDBMS.dBase
+                Case eDBMS.eDBase
 
             End Select
         ElseIf TypeOf Connection Is SqlClient.SqlConnection Then
@@ -293,23 +293,23 @@ Partial Public Class clsAccess
     ''' Every OleDb connection reports Access, whatever engine is behind it; DBMS tells those apart.
     ''' </summary>
     Public Function ProviderType(ByRef Connection As Object) As eProviderType
-        If Connection Is Nothing Then Return eProviderType.None
+        If Connection Is Nothing Then Return CType(0, eProviderType)
         If TypeOf Connection Is OleDb.OleDbConnection Then
-            Return eProviderType.Access
+            Return eProviderType.OleDb
         ElseIf TypeOf Connection Is SqlClient.SqlConnection Then
-            Return eProviderType.SqlServer
+            Return eProviderType.SQLClient
         ElseIf TypeOf Connection Is SqlServerCe.SqlCeConnection Then
             Return eProviderType.SqlServerCE
         ElseIf TypeOf Connection Is OracleConnection Then
-            Return eProviderType.Oracle
+            Return eProviderType.OracleClient
         ElseIf TypeOf Connection Is MySql.Data.MySqlClient.MySqlConnection Then
             Return eProviderType.MySQL
         ElseIf TypeOf Connection Is SQLite.SQLiteConnection Then
             Return eProviderType.SQLite
         ElseIf TypeOf Connection Is NpgsqlConnection Then
-            Return eProviderType.PostgreSQL
+            Return eProviderType.NPGSQL
         Else
-            Return eProviderType.None
+            Return CType(0, eProviderType)
         End If
     End Function
 

@@ -278,21 +278,21 @@ Partial Public Class clsAccess
                             End If
                         Case "guid"
                             If clsGlobalFunctions.IsGUID(iRow(iCol.ColumnName).ToString) Then
-                                sSQL2.Append(clsGlobalFunctions.FormatGUID(iRow(iCol.ColumnName).ToString, NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access, ",", True))
+                                sSQL2.Append(clsGlobalFunctions.FormatGUID(iRow(iCol.ColumnName).ToString, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, ",", True))
                             Else
                                 sSQL2.Append("NULL")
                             End If
                         Case Else
                             If BaseClasses.clsGlobalFunctions.Contains(MemoColumns, iCol.ColumnName, True) Then
-                                sSQL2.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(iRow(iCol.ColumnName), ""), True, True, "", Enums.eDBMS.Unbekannt, False, False, False))
+                                sSQL2.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(iRow(iCol.ColumnName), ""), True, True, "", Enums.eDBMS.eUnbekannt, False, False, False))
                             Else
                                 ' Non-memo text is cut to its first 255 characters to fit
                                 ' TEXT(255). A 300-character value keeps characters 0 to 254. Memo
                                 ' columns are written in full.
                                 If clsGlobalFunctions.NZ(iRow(iCol.ColumnName), "").ToString.Length > 255 Then
-                                    sSQL2.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(iRow(iCol.ColumnName), "").ToString.Substring(0, 255).ToString, True, True, "", Enums.eDBMS.Unbekannt, False, False, False))
+                                    sSQL2.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(iRow(iCol.ColumnName), "").ToString.Substring(0, 255).ToString, True, True, "", Enums.eDBMS.eUnbekannt, False, False, False))
                                 Else
-                                    sSQL2.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(iRow(iCol.ColumnName), ""), True, True, "", Enums.eDBMS.Unbekannt, False, False, False))
+                                    sSQL2.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(iRow(iCol.ColumnName), ""), True, True, "", Enums.eDBMS.eUnbekannt, False, False, False))
                                 End If
                             End If
                     End Select
@@ -445,19 +445,19 @@ Partial Public Class clsAccess
         ' Dbf, MySql and PostgreSQL are not listed here and return an empty string, unlike
         ' GetDBMSName and DBMSShortText.
         Select Case oDBMS
-            Case Enums.eDBMS.Access
+            Case Enums.eDBMS.eAccess
                 Return "Microsoft Access-Datenbank"
-            Case Enums.eDBMS.DBase
+            Case Enums.eDBMS.eDBase
                 Return "DBase-Datenbank"
-            Case Enums.eDBMS.Oracle
+            Case Enums.eDBMS.eOracle
                 Return "Oracle-Datenbank"
-            Case Enums.eDBMS.SQLite
+            Case Enums.eDBMS.eSQLite
                 Return "SQLite-Datenbank"
-            Case Enums.eDBMS.SQLServer
+            Case Enums.eDBMS.eSQLServer
                 Return "SQL Server-Datenbank"
-            Case Enums.eDBMS.SQLServerCE
+            Case Enums.eDBMS.eSQLServerCompact
                 Return "SQL Server Compact-Datenbank"
-            Case Enums.eDBMS.Unbekannt
+            Case Enums.eDBMS.eUnbekannt
                 Return "Unbekanntes DBMS"
             Case Else
                 Return ""
@@ -471,25 +471,25 @@ Partial Public Class clsAccess
     ''' <summary>Anzeigename des Datenbank-Management-System ermitteln</summary>
     Public Function GetDBMSName(nDBMS As Enums.eDBMS) As String
         Select Case nDBMS
-            Case Enums.eDBMS.Access
+            Case Enums.eDBMS.eAccess
                 Return "Microsoft Access"
-            Case Enums.eDBMS.DBase
+            Case Enums.eDBMS.eDBase
                 Return "DBase"
-            Case Enums.eDBMS.Dbf
+            Case Enums.eDBMS.eDBF
                 Return "DBF"
-            Case Enums.eDBMS.MySql
+            Case Enums.eDBMS.eMySQL
                 Return "MySQL"
-            Case Enums.eDBMS.Oracle
+            Case Enums.eDBMS.eOracle
                 Return "Oracle"
-            Case Enums.eDBMS.PostgreSQL
+            Case Enums.eDBMS.ePostGreSQL
                 Return "PostgreSQL"
-            Case Enums.eDBMS.SQLite
+            Case Enums.eDBMS.eSQLite
                 Return "SQLite"
-            Case Enums.eDBMS.SQLServer
+            Case Enums.eDBMS.eSQLServer
                 Return "SQL Server"
-            Case Enums.eDBMS.SQLServerCE
+            Case Enums.eDBMS.eSQLServerCompact
                 Return "SQL Server Compact"
-            Case Enums.eDBMS.Unbekannt
+            Case Enums.eDBMS.eUnbekannt
                 Return "unbekannt"
             Case Else
                 Return ""
@@ -498,25 +498,25 @@ Partial Public Class clsAccess
 
     Public Function DBMSShortText(nDBMS As Enums.eDBMS) As String
         Select Case nDBMS
-            Case Enums.eDBMS.Access
+            Case Enums.eDBMS.eAccess
                 Return "MS Access"
-            Case Enums.eDBMS.DBase
+            Case Enums.eDBMS.eDBase
                 Return "DBase"
-            Case Enums.eDBMS.Dbf
+            Case Enums.eDBMS.eDBF
                 Return "DBF"
-            Case Enums.eDBMS.MySql
+            Case Enums.eDBMS.eMySQL
                 Return "MySQL"
-            Case Enums.eDBMS.Oracle
+            Case Enums.eDBMS.eOracle
                 Return "Oracle"
-            Case Enums.eDBMS.PostgreSQL
+            Case Enums.eDBMS.ePostGreSQL
                 Return "PostgreSQL"
-            Case Enums.eDBMS.SQLite
+            Case Enums.eDBMS.eSQLite
                 Return "SQLite"
-            Case Enums.eDBMS.SQLServer
+            Case Enums.eDBMS.eSQLServer
                 Return "SQL Server"
-            Case Enums.eDBMS.SQLServerCE
+            Case Enums.eDBMS.eSQLServerCompact
                 Return "SQL Server CE"
-            Case Enums.eDBMS.Unbekannt
+            Case Enums.eDBMS.eUnbekannt
                 Return "DBMS unbekannt"
             Case Else
                 Return ""

@@ -54,8 +54,8 @@ Partial Public Class clsAccess
 
             Select Case nDBMS
 
-                Case Enums.eDBMS.IBM_DB2,
-                     Enums.eDBMS.ORACLE
+                Case DBMSOther.IBM_DB2,
+                     Enums.eDBMS.eOracle
                     Return True
 
                 Case Else
@@ -117,8 +117,8 @@ Partial Public Class clsAccess
 
                 ' Other OleDb systems, such as Access_DB, get no transaction and fall through to
                 ' Nothing. Callers must accept Nothing, and Commit and Rollback do nothing for it.
-                Case Enums.eDBMS.Access_2007,
-                         Enums.eDBMS.IBM_DB2
+                Case Enums.eDBMS.eAccess,
+                         DBMSOther.IBM_DB2
                     Return Conn.BeginTransaction
 
             End Select
@@ -471,7 +471,7 @@ Partial Public Class clsAccess
         ' The SQL_SERVER case writes the row limit as TOP (2); every other system uses TOP 2.
         Select Case DBMS(Conn)
 
-            Case Enums.eDBMS.SQL_SERVER
+            Case Enums.eDBMS.eSQLServer
                 ' This first query only fetches the column names, so at most two rows are read.
                 DA = New OleDbDataAdapter("SELECT TOP (2) * FROM [" & sTableName & "$]", Conn)
                 DA.Fill(DS)
@@ -590,9 +590,9 @@ Partial Public Class clsAccess
 
                 ' Only these OleDb systems are dropped. Any other returns False without running a
                 ' statement, though the connection may already have been opened.
-                Case Enums.eDBMS.Access_DB,
-                     Enums.eDBMS.Access_2007,
-                     Enums.eDBMS.IBM_DB2
+                Case Enums.eDBMS.eAccess,
+                     Enums.eDBMS.eAccess,
+                     DBMSOther.IBM_DB2
                     ' TableName is inserted into the statement as given, so it must already be a
                     ' valid identifier for the target system.
                     SQL = "DROP TABLE " & TableName

@@ -86,7 +86,7 @@ Namespace Components
 
                 Select Case DBMS(oCon)
 
-                    Case eDBMS.SQL
+                    Case eDBMS.eSQLServer
 
                         sbSQL.Append("DELETE ")
                         ' TOP (n) limits each run to n rows, so the loop below deletes in batches
@@ -95,7 +95,7 @@ Namespace Components
                         sbSQL.Append("FROM " & TableName & " ")
                         If Criteria.Trim <> "" Then sbSQL.Append("WHERE (" & Criteria & ") ")
 
-                    Case eDBMS.Oracle
+                    Case eDBMS.eOracle
 
                         sbSQL.Append("DELETE ")
                         sbSQL.Append("FROM " & TableName & " ")
@@ -358,7 +358,7 @@ Namespace Components
 
                 ' This is called after DCount above, so the count used the Criteria as it was
                 ' passed in.
-                UpdateQueryForDBMS_ISNULL(Criteria, eDBMS.PostgreSQL)
+                UpdateQueryForDBMS_ISNULL(Criteria, eDBMS.ePostGreSQL)
 
                 sbSQL.Append("DELETE ")
                 ' PostgreSQL DELETE takes no LIMIT, so the batch is picked by ctid in a subquery.
@@ -488,7 +488,7 @@ Namespace Components
 
                 Select Case DBMS(Connection)
 
-                    Case eDBMS.SQL
+                    Case eDBMS.eSQLServer
 
 
                         ' The names come from the catalog views, because SQL Server generates
@@ -568,17 +568,17 @@ Namespace Components
 
                 Select Case DBMS(Connection)
 
-                    Case eDBMS.SQL
+                    Case eDBMS.eSQLServer
                         Execute(oCon, "ALTER TABLE " & TableName & " DROP CONSTRAINT " & ConstraintName, nCommandTimeout, oTran, True)
                         Return True
 
-                    Case eDBMS.Access
+                    Case eDBMS.eAccess
                         ' Access handles the constraint as an index, so it is removed with DROP
                         ' INDEX ... ON table.
                         Execute(oCon, "DROP INDEX " & ConstraintName & " ON " & TableName, nCommandTimeout, oTran, True)
                         Return True
 
-                    Case eDBMS.Oracle
+                    Case eDBMS.eOracle
                         ' Oracle stores unquoted identifiers in upper case, so both names are
                         ' upper-cased to match the data dictionary.
                         Execute(oCon, "ALTER TABLE " & TableName.ToUpper & " DROP CONSTRAINT " & ConstraintName.ToUpper, nCommandTimeout, oTran, True)
@@ -709,13 +709,13 @@ Namespace Components
                 End If
 
                 Select Case DBMS(oCon)
-                    Case eDBMS.Access, eDBMS.SQL
+                    Case eDBMS.eAccess, eDBMS.eSQLServer
 
                         SQL = "DROP VIEW " & ViewName
                         Execute(oCon, SQL, nCommandTimeout, oTran, True)
                         Return True
 
-                    Case eDBMS.Oracle
+                    Case eDBMS.eOracle
 
                         ' The view name is upper-cased for Oracle, as in DeleteConstraint.
                         SQL = "DROP VIEW " & ViewName.ToUpper

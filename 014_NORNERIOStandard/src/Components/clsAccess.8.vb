@@ -56,11 +56,11 @@ Namespace Components
                 ' Over OleDb, only SQL Server and Oracle are handled. Any other database falls
                 ' through to Return False without sending a statement.
                 Select Case DBMS(cn)
-                    Case eDBMS.SQLServer
+                    Case eDBMS.eSQLServer
                         strSQL = "DROP TRIGGER " & TriggerName
                         Execute(cn, strSQL, nCommandTimeout, t, True)
                         Return True
-                    Case eDBMS.Oracle
+                    Case eDBMS.eOracle
                         ' Oracle stores unquoted names in upper case, so the name is uppercased to
                         ' match the stored trigger.
                         strSQL = "DROP TRIGGER " & TriggerName.ToUpper
@@ -139,10 +139,10 @@ Namespace Components
                 Dim t As OleDbTransaction = TryCast(Transaction, OleDbTransaction)
                 If cn.State <> 1 Then cn.Open()
                 Select Case DBMS(cn)
-                    Case eDBMS.SQLServer, eDBMS.Access
+                    Case eDBMS.eSQLServer, eDBMS.eAccess
                         strSQL = "DROP INDEX " & IndexName & " ON " & TableName
                         Execute(cn, strSQL, nCommandTimeout, t, True)
-                    Case eDBMS.Oracle
+                    Case eDBMS.eOracle
                         ' The count over USER_INDEXES skips the drop when the index is absent, so
                         ' repeated calls succeed. It only finds indexes in the current user's
                         ' schema. TableName is not used, because Oracle index names are unique per
@@ -232,7 +232,7 @@ Namespace Components
                 Dim t As OleDbTransaction = TryCast(Transaction, OleDbTransaction)
                 If cn.State <> ConnectionState.Open Then cn.Open()
                 Select Case DBMS(Connection)
-                    Case eDBMS.SQLServer
+                    Case eDBMS.eSQLServer
                         ' The lookup receives the same transaction as the drops. SqlClient refuses
                         ' a command on a connection with a pending local transaction unless the
                         ' command is enlisted in it.
@@ -241,7 +241,7 @@ Namespace Components
                             Execute(cn, strSQL, nCommandTimeout, t, True)
                         Next
                         Return True
-                    Case eDBMS.Access
+                    Case eDBMS.eAccess
                         For Each Name As String In GetPrimaryKeys(cn, TableName, nCommandTimeout, t)
                             ' In Access the primary key is held as an index, so it is removed with
                             ' DROP INDEX instead of DROP CONSTRAINT.
@@ -249,7 +249,7 @@ Namespace Components
                             Execute(cn, strSQL, nCommandTimeout, t, True)
                         Next
                         Return True
-                    Case eDBMS.Oracle
+                    Case eDBMS.eOracle
                         For Each Name As String In GetPrimaryKeys(cn, TableName, nCommandTimeout, t)
                             ' Both table and constraint names are uppercased to match Oracle's
                             ' stored form of unquoted identifiers.
@@ -342,7 +342,7 @@ Namespace Components
                 Dim t As OleDbTransaction = TryCast(Transaction, OleDbTransaction)
                 If cn.State <> 1 Then cn.Open()
                 Select Case DBMS(cn)
-                    Case eDBMS.SQLServer
+                    Case eDBMS.eSQLServer
                         ' SQL Server will not drop a column while an index or a default constraint
                         ' still refers to it. So the index found by ExistIndex and then the
                         ' default constraints are removed first, and the column last. A blank
@@ -353,12 +353,12 @@ Namespace Components
                         DeleteDefaultConstraints(cn, TableName, FieldName, nCommandTimeout, t)
                         Execute(cn, "ALTER TABLE " & TableName.Trim & " DROP COLUMN " & FieldName.Trim, nCommandTimeout, t, True)
                         Return True
-                    Case eDBMS.Oracle
+                    Case eDBMS.eOracle
                         ' There is no index step for Oracle, because dropping a column there also
                         ' drops indexes and constraints on it.
                         Execute(cn, "ALTER TABLE " & TableName.Trim.ToUpper & " DROP COLUMN " & FieldName.Trim.ToUpper, nCommandTimeout, t, True)
                         Return True
-                    Case eDBMS.Access
+                    Case eDBMS.eAccess
                         ' Access has no default-constraint step, and its ALTER TABLE uses DROP
                         ' without the COLUMN keyword.
                         strSQL = ExistIndex(cn, TableName, FieldName, nCommandTimeout, t, False)

@@ -39,7 +39,7 @@ Partial Public Class clsAccess
             End If
 
             Select Case DBMS(Connection)
-                Case eDBMS.MSAccess
+                Case eDBMS.eAccess
                     ' In the OLE DB TABLE_CONSTRAINTS rowset, column 2 is CONSTRAINT_NAME and
                     ' column 5 is TABLE_NAME. Only constraints whose name contains "_FK"
                     ' (case-sensitive) are taken.
@@ -79,7 +79,7 @@ Partial Public Class clsAccess
                     Next
 
                     Return True
-                Case eDBMS.MSSQLServer
+                Case eDBMS.eSQLServer
                     ' Doubling single quotes keeps the name inside the literal. Tables are matched
                     ' by name only, with no schema filter.
                     sSQL = "SELECT k.name AS CONSTRAINT_NAME FROM sys.foreign_keys AS k join sys.tables AS t ON t.object_id = k.parent_object_id WHERE k.type='F' AND t.name='" & TableName.Replace("'", "''") & "'"
@@ -100,7 +100,7 @@ Partial Public Class clsAccess
                     Next
 
                     Return True
-                Case eDBMS.ORACLE
+                Case eDBMS.eOracle
                     ' Oracle stores unquoted names in upper case, hence ToUpper. Type 'R' selects
                     ' referential (foreign key) constraints, and only tables in user_constraints
                     ' are searched.
@@ -263,13 +263,13 @@ Partial Public Class clsAccess
 
         Properties = New DataBaseConnectionProperties
 
-        sServer = Registry.GetSetting(clsRegistry.eRegistryType.ApplicationUsers, "Software\melrevik GmbH\" & AppTitle & "\Settings", "DataBase_ServerName", "")
-        sDatabase = Registry.GetSetting(clsRegistry.eRegistryType.ApplicationUsers, "Software\melrevik GmbH\" & AppTitle & "\Settings", "DataBase_InitialCatalog", "")
+        sServer = Registry.GetSetting(clsRegistry.eRegistryType.HKEY_CURRENT_USER, "Software\melrevik GmbH\" & AppTitle & "\Settings", "DataBase_ServerName", "")
+        sDatabase = Registry.GetSetting(clsRegistry.eRegistryType.HKEY_CURRENT_USER, "Software\melrevik GmbH\" & AppTitle & "\Settings", "DataBase_InitialCatalog", "")
         ' The default "1" converts to True. Saved values are CStr(Boolean), i.e. "True"/"False",
         ' which CBool also reads. Any other non-numeric text throws InvalidCastException.
-        bIntegrated = CBool(Registry.GetSetting(clsRegistry.eRegistryType.ApplicationUsers, "Software\melrevik GmbH\" & AppTitle & "\Settings", "DataBase_IntegratedSecurity", "1"))
-        sUsername = Registry.GetSetting(clsRegistry.eRegistryType.ApplicationUsers, "Software\melrevik GmbH\" & AppTitle & "\Settings", "DataBase_UserID", "")
-        sPassword = Registry.GetSetting(clsRegistry.eRegistryType.ApplicationUsers, "Software\melrevik GmbH\" & AppTitle & "\Settings", "DataBase_Password", "")
+        bIntegrated = CBool(Registry.GetSetting(clsRegistry.eRegistryType.HKEY_CURRENT_USER, "Software\melrevik GmbH\" & AppTitle & "\Settings", "DataBase_IntegratedSecurity", "1"))
+        sUsername = Registry.GetSetting(clsRegistry.eRegistryType.HKEY_CURRENT_USER, "Software\melrevik GmbH\" & AppTitle & "\Settings", "DataBase_UserID", "")
+        sPassword = Registry.GetSetting(clsRegistry.eRegistryType.HKEY_CURRENT_USER, "Software\melrevik GmbH\" & AppTitle & "\Settings", "DataBase_Password", "")
 
         If sServer <> "" AndAlso sDatabase <> "" Then
             Properties.ServerName = sServer
@@ -327,11 +327,11 @@ Partial Public Class clsAccess
                 ' Working INI settings are copied into the registry so the next call succeeds at
                 ' the first step.
                 If Not Connection Is Nothing Then
-                    Registry.SaveSetting(clsRegistry.eRegistryType.ApplicationUsers, "Software\melrevik GmbH\" & AppTitle & "\Settings", "DataBase_ServerName", sServer)
-                    Registry.SaveSetting(clsRegistry.eRegistryType.ApplicationUsers, "Software\melrevik GmbH\" & AppTitle & "\Settings", "DataBase_InitialCatalog", sDatabase)
-                    Registry.SaveSetting(clsRegistry.eRegistryType.ApplicationUsers, "Software\melrevik GmbH\" & AppTitle & "\Settings", "DataBase_IntegratedSecurity", CStr(bIntegrated))
-                    Registry.SaveSetting(clsRegistry.eRegistryType.ApplicationUsers, "Software\melrevik GmbH\" & AppTitle & "\Settings", "DataBase_UserID", sUsername)
-                    Registry.SaveSetting(clsRegistry.eRegistryType.ApplicationUsers, "Software\melrevik GmbH\" & AppTitle & "\Settings", "DataBase_Password", sPassword)
+                    Registry.SaveSetting(clsRegistry.eRegistryType.HKEY_CURRENT_USER, "Software\melrevik GmbH\" & AppTitle & "\Settings", "DataBase_ServerName", sServer)
+                    Registry.SaveSetting(clsRegistry.eRegistryType.HKEY_CURRENT_USER, "Software\melrevik GmbH\" & AppTitle & "\Settings", "DataBase_InitialCatalog", sDatabase)
+                    Registry.SaveSetting(clsRegistry.eRegistryType.HKEY_CURRENT_USER, "Software\melrevik GmbH\" & AppTitle & "\Settings", "DataBase_IntegratedSecurity", CStr(bIntegrated))
+                    Registry.SaveSetting(clsRegistry.eRegistryType.HKEY_CURRENT_USER, "Software\melrevik GmbH\" & AppTitle & "\Settings", "DataBase_UserID", sUsername)
+                    Registry.SaveSetting(clsRegistry.eRegistryType.HKEY_CURRENT_USER, "Software\melrevik GmbH\" & AppTitle & "\Settings", "DataBase_Password", sPassword)
 
                     Return True
                 Else
@@ -372,11 +372,11 @@ Partial Public Class clsAccess
                         End If
 
                         If Not Connection Is Nothing Then
-                            Registry.SaveSetting(clsRegistry.eRegistryType.ApplicationUsers, "Software\melrevik GmbH\" & AppTitle & "\Settings", "DataBase_ServerName", Properties.ServerName)
-                            Registry.SaveSetting(clsRegistry.eRegistryType.ApplicationUsers, "Software\melrevik GmbH\" & AppTitle & "\Settings", "DataBase_InitialCatalog", Properties.InitialCatalog)
-                            Registry.SaveSetting(clsRegistry.eRegistryType.ApplicationUsers, "Software\melrevik GmbH\" & AppTitle & "\Settings", "DataBase_IntegratedSecurity", CStr(Properties.IntegratedSecurity))
-                            Registry.SaveSetting(clsRegistry.eRegistryType.ApplicationUsers, "Software\melrevik GmbH\" & AppTitle & "\Settings", "DataBase_UserID", Properties.UserID)
-                            Registry.SaveSetting(clsRegistry.eRegistryType.ApplicationUsers, "Software\melrevik GmbH\" & AppTitle & "\Settings", "DataBase_Password", Properties.Password)
+                            Registry.SaveSetting(clsRegistry.eRegistryType.HKEY_CURRENT_USER, "Software\melrevik GmbH\" & AppTitle & "\Settings", "DataBase_ServerName", Properties.ServerName)
+                            Registry.SaveSetting(clsRegistry.eRegistryType.HKEY_CURRENT_USER, "Software\melrevik GmbH\" & AppTitle & "\Settings", "DataBase_InitialCatalog", Properties.InitialCatalog)
+                            Registry.SaveSetting(clsRegistry.eRegistryType.HKEY_CURRENT_USER, "Software\melrevik GmbH\" & AppTitle & "\Settings", "DataBase_IntegratedSecurity", CStr(Properties.IntegratedSecurity))
+                            Registry.SaveSetting(clsRegistry.eRegistryType.HKEY_CURRENT_USER, "Software\melrevik GmbH\" & AppTitle & "\Settings", "DataBase_UserID", Properties.UserID)
+                            Registry.SaveSetting(clsRegistry.eRegistryType.HKEY_CURRENT_USER, "Software\melrevik GmbH\" & AppTitle & "\Settings", "DataBase_Password", Properties.Password)
 
                             bContinue = True
                         Else

@@ -375,7 +375,7 @@ Partial Public Class clsAccess
                     ' sSQL is rewritten before the command is built, so PostgreSQL runs the text
                     ' as changed by UpdateQueryForDBMS_ISNULL, which need not match the caller's
                     ' text.
-                    UpdateQueryForDBMS_ISNULL(sSQL, eDBMS.PostgreSQL)
+                    UpdateQueryForDBMS_ISNULL(sSQL, eDBMS.ePostGreSQL)
 
                     ncmd = New NpgsqlCommand(sSQL, nConnection)
                     If Transaction IsNot Nothing Then ncmd.Transaction = nTrans

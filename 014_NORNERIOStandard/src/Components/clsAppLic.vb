@@ -568,33 +568,33 @@ nochmal:
         Splitted = GetRegPathName()
 
         'So, Prüfen und gegebenfalls Setzen der Registrierwerte
-        If reg.GetSetting(NORNERIO.Standard.BaseClasses.clsRegistry.eRegistryType.RegCurrentUser, Hkcu & "\" & Splitted, "HxD03", "0") = "1" Then
+        If reg.GetSetting(NORNERIO.Standard.BaseClasses.clsRegistry.eRegistryType.HKEY_CURRENT_USER, Hkcu & "\" & Splitted, "HxD03", "0") = "1" Then
           DemoDesaktiviert = True
         End If
 
-        strSetting = reg.GetSetting(NORNERIO.Standard.BaseClasses.clsRegistry.eRegistryType.RegCurrentUser, Hkcu & "\" & Splitted, "HxD01", "48")
+        strSetting = reg.GetSetting(NORNERIO.Standard.BaseClasses.clsRegistry.eRegistryType.HKEY_CURRENT_USER, Hkcu & "\" & Splitted, "HxD01", "48")
         DemoTest = CInt(clsGlobalFunctions.SeperatedStringToTextString(strSetting, ";", True))
 
 
         If DemoTest = 0 Then
-          reg.SaveSetting(NORNERIO.Standard.BaseClasses.clsRegistry.eRegistryType.RegCurrentUser, Hkcu & "\" & Splitted, "HxD01", clsGlobalFunctions.TextStringToSeperatedString(Tage.ToString, ";", True))
+          reg.SaveSetting(NORNERIO.Standard.BaseClasses.clsRegistry.eRegistryType.HKEY_CURRENT_USER, Hkcu & "\" & Splitted, "HxD01", clsGlobalFunctions.TextStringToSeperatedString(Tage.ToString, ";", True))
         End If
 
         'Prüfen ob DemoZeitraum abgelaufen
         If DemoDesaktiviert = False Then
-          strSetting = reg.GetSetting(NORNERIO.Standard.BaseClasses.clsRegistry.eRegistryType.RegCurrentUser, Hkcu & "\" & Splitted, "HxD02", "48")
+          strSetting = reg.GetSetting(NORNERIO.Standard.BaseClasses.clsRegistry.eRegistryType.HKEY_CURRENT_USER, Hkcu & "\" & Splitted, "HxD02", "48")
           dDemoEnd = CInt(clsGlobalFunctions.SeperatedStringToTextString(strSetting, ";", True))
 
           If dDemoEnd = 0 Then
-            reg.SaveSetting(NORNERIO.Standard.BaseClasses.clsRegistry.eRegistryType.RegCurrentUser, Hkcu & "\" & Splitted, "HxD02", clsGlobalFunctions.TextStringToSeperatedString(Tage.ToString, ";", True))
+            reg.SaveSetting(NORNERIO.Standard.BaseClasses.clsRegistry.eRegistryType.HKEY_CURRENT_USER, Hkcu & "\" & Splitted, "HxD02", clsGlobalFunctions.TextStringToSeperatedString(Tage.ToString, ";", True))
             RestDemoDays = DemoDays
           Else
             If Tage < dDemoEnd Then
-              reg.SaveSetting(NORNERIO.Standard.BaseClasses.clsRegistry.eRegistryType.RegCurrentUser, Hkcu & "\" & Splitted, "HxD03", "1")
+              reg.SaveSetting(NORNERIO.Standard.BaseClasses.clsRegistry.eRegistryType.HKEY_CURRENT_USER, Hkcu & "\" & Splitted, "HxD03", "1")
               DemoDesaktiviert = True
               RestDemoDays = 0
             Else
-              reg.SaveSetting(NORNERIO.Standard.BaseClasses.clsRegistry.eRegistryType.RegCurrentUser, Hkcu & "\" & Splitted, "HxD02", clsGlobalFunctions.TextStringToSeperatedString(Tage.ToString, ";", True))
+              reg.SaveSetting(NORNERIO.Standard.BaseClasses.clsRegistry.eRegistryType.HKEY_CURRENT_USER, Hkcu & "\" & Splitted, "HxD02", clsGlobalFunctions.TextStringToSeperatedString(Tage.ToString, ";", True))
               RestDemoDays = DemoDays - CInt(Tage - DemoTest)
             End If
           End If

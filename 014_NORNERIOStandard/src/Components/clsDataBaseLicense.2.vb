@@ -205,7 +205,7 @@ Partial Public Class clsDataBaseLicense
         ' Only MSSQLS, MSSQLX and MY_SQL connections are accepted. Any other DBMS throws with
         ' error code -12.
         Select Case Me.Access.DBMS(Temp_Connection)
-            Case BaseClasses.Enums.eDBMS.MSSQLS, BaseClasses.Enums.eDBMS.MSSQLX, BaseClasses.Enums.eDBMS.MY_SQL
+            Case BaseClasses.Enums.eDBMS.eSQLServer, BaseClasses.Enums.eDBMS.eSQLServer, BaseClasses.Enums.eDBMS.eMySQL
             Case Else
                 Throw New NotImplementedException("Die Verbindung ist keine gültige Server Verbindung. (Fehlercode: -12)")
         End Select
@@ -217,7 +217,7 @@ Partial Public Class clsDataBaseLicense
         _ConnectionInstance = udl.InstanceName
 
         Select Case Me.Access.DBMS(Temp_Connection)
-            Case BaseClasses.Enums.eDBMS.MY_SQL
+            Case BaseClasses.Enums.eDBMS.eMySQL
                 ' For MY_SQL the database name is taken from UserID instead of InitialCatalog.
                 _ConnectionDataBase = udl.UserID
             Case Else

@@ -28,7 +28,7 @@ Namespace Components
                 ' Only these three server DBMS are accepted. Every other value ends the check with
                 ' error -22 before the connection is opened.
                 Select Case Access.DBMS(_Connection)
-                    Case eDBMS.SQL_SERVER_2012, eDBMS.ORACLE_DRIVER_MSDAORA, eDBMS.POSTGRESQL
+                    Case eDBMS.eSQLServer, eDBMS.eOracle, eDBMS.ePostGreSQL
                     Case Else
                         RaiseEvent ShowLicenseMessage("Die angegebene Datenbank ist keine gültige Server Datenbank (Fehlercode: -22).")
                         Return False
@@ -323,16 +323,16 @@ Namespace Components
             ' SQL is only built for these three DBMS, matching the set that CheckDataBaseStructure
             ' accepts.
             Select Case DBMS
-                Case eDBMS.SQL_SERVER_2012
+                Case eDBMS.eSQLServer
                     SQL.Append("UPDATE tblSession SET SessionStart=GETDATE(), DataBaseName='" & DataBaseName.Replace("'", "''").Trim & "', DataBaseUserName='" & DataBaseUserName.Replace("'", "''").Trim & "' ")
                     SQL.Append("WHERE ID_Session=" & ID_Session)
-                Case eDBMS.ORACLE_DRIVER_MSDAORA
+                Case eDBMS.eOracle
                     ' On Oracle the timestamp comes from the client clock, formatted to match the
                     ' 'dd.mm.yyyy hh24:mi:ss' mask. SQL Server and PostgreSQL use the server clock
                     ' instead.
                     SQL.Append("UPDATE tblSession SET SessionStart=to_date('" & Now.ToString("dd.MM.yyyy HH:mm:ss") & "', 'dd.mm.yyyy hh24:mi:ss'), DataBaseName='" & DataBaseName.Replace("'", "''").Trim & "', DataBaseUserName='" & DataBaseUserName.Replace("'", "''").Trim & "' ")
                     SQL.Append("WHERE ID_Session=" & ID_Session)
-                Case eDBMS.POSTGRESQL
+                Case eDBMS.ePostGreSQL
                     SQL.Append("UPDATE tblSession SET SessionStart=now(), DataBaseName='" & DataBaseName.Replace("'", "''").Trim & "', DataBaseUserName='" & DataBaseUserName.Replace("'", "''").Trim & "' ")
                     SQL.Append("WHERE ID_Session=" & ID_Session)
             End Select
@@ -384,12 +384,12 @@ Namespace Components
             If Messages_IsAvailable = False Then Return Result
 
             Select Case DBMS
-                Case eDBMS.SQL_SERVER_2012, eDBMS.ORACLE_DRIVER_MSDAORA
+                Case eDBMS.eSQLServer, eDBMS.eOracle
                     Data = FormatDate(Now(), _Connection, False)
                     ' This purge has no DataBaseName filter. Expired messages of all target
                     ' databases are deleted before reading.
                     SQL.Append("DELETE FROM tblMessages WHERE ValidTo < " & Data)
-                Case eDBMS.POSTGRESQL
+                Case eDBMS.ePostGreSQL
                     Data = GetTimestamp(Now(), True).ToString
                     SQL.Append("DELETE FROM tblMessages WHERE ValidTo < " & Data)
             End Select
@@ -397,16 +397,16 @@ Namespace Components
             SQL.Clear()
 
             Select Case DBMS
-                Case eDBMS.SQL_SERVER_2012
+                Case eDBMS.eSQLServer
                     Data = FormatDate(Now(), _Connection, False)
                     ' DataBaseName is used as a LIKE pattern, so % and _ in it act as wildcards.
                     ' Oracle and PostgreSQL compare in upper case. On SQL Server, case handling
                     ' follows the column collation.
                     SQL.Append("SELECT * FROM tblMessages WHERE ValidTo >= " & Data & " AND DataBaseName LIKE '" & DataBaseName.Replace("'", "''").Trim & "' ORDER BY ID_Message")
-                Case eDBMS.ORACLE_DRIVER_MSDAORA
+                Case eDBMS.eOracle
                     Data = FormatDate(Now(), _Connection, False)
                     SQL.Append("SELECT * FROM tblMessages WHERE ValidTo >= " & Data & " AND UPPER(DataBaseName) LIKE '" & DataBaseName.Replace("'", "''").Trim.ToUpper & "' ORDER BY ID_Message")
-                Case eDBMS.POSTGRESQL
+                Case eDBMS.ePostGreSQL
                     Data = GetTimestamp(Now(), True).ToString
                     SQL.Append("SELECT * FROM tblMessages WHERE ValidTo >= " & Data & " AND UPPER(DataBaseName) LIKE '" & DataBaseName.Replace("'", "''").Trim.ToUpper & "' ORDER BY ID_Message")
             End Select
@@ -450,14 +450,14 @@ Namespace Components
                 If Messages_IsAvailable = False Then Return 0
 
                 Select Case DBMS
-                    Case eDBMS.SQL_SERVER_2012, eDBMS.ORACLE_DRIVER_MSDAORA
+                    Case eDBMS.eSQLServer, eDBMS.eOracle
                         ' ValidTo is the current time plus ValidMinutes. For example, 30 at 10:00
                         ' gives 10:30. A negative value gives a time in the past, which the next
                         ' Messages_Get deletes.
                         Converted = FormatDate(DateAdd(DateInterval.Minute, ValidMinutes, Now), _Connection, False)
                         SQL.Append("INSERT INTO tblMessages (DataBaseName, Message, ValidTo) VALUES (")
                         SQL.Append("'" & DataBaseName.Replace("'", "''").Trim & "','" & Message.Replace("'", "''").Trim & "'," & Converted & ")")
-                    Case eDBMS.POSTGRESQL
+                    Case eDBMS.ePostGreSQL
                         Converted = GetTimestamp(DateAdd(DateInterval.Minute, ValidMinutes, Now), True).ToString
                         SQL.Append("INSERT INTO tblMessages (DataBaseName, Message, ValidTo) VALUES (")
                         SQL.Append("'" & DataBaseName.Replace("'", "''").Trim & "','" & Message.Replace("'", "''").Trim & "'," & Converted & ")")

@@ -61,18 +61,18 @@ Namespace Components
 
                 Select Case DBMS
 
-                    Case Enums.eDBMS.MSSQLServer
+                    Case Enums.eDBMS.eSQLServer
 
                         strSQL.Append("INSERT INTO tblSession (ID_License, UserName, SessionStart, DataBaseName, SessionLogin, DataBaseUserName) VALUES (")
                         strSQL.Append(CStr(ID_License) & ",'" & UserName.Replace("'", "''").Trim & "',GETDATE(),'" & TmpGUID & "',GETDATE(),'')")
 
-                    Case Enums.eDBMS.Oracle
+                    Case Enums.eDBMS.eOracle
 
                         strSQL.Append("INSERT INTO tblSession (ID_License, UserName, SessionStart, DataBaseName, SessionLogin, DataBaseUserName) VALUES (")
                         strSQL.Append(CStr(ID_License) & ",'" & UserName.Replace("'", "''").Trim & "',to_date('" & Now.ToString("dd.MM.yyyy HH:mm:ss") & "', 'dd.mm.yyyy hh24:mi:ss'),'" & TmpGUID & "',to_date('" & Now.ToString("dd.MM.yyyy HH:mm:ss") & "', 'dd.mm.yyyy hh24:mi:ss'),'')")
 
 
-                    Case Enums.eDBMS.PostgreSQL
+                    Case Enums.eDBMS.ePostGreSQL
 
                         strSQL.Append("INSERT INTO tblSession (ID_License, UserName, SessionStart, DataBaseName, SessionLogin, DataBaseUserName) VALUES (")
                         strSQL.Append(CStr(ID_License) & ",'" & UserName.Replace("'", "''").Trim & "',now(),'" & TmpGUID & "',now(),'')")
@@ -110,11 +110,11 @@ Namespace Components
                 If _ConnectionChecked = False Then Exit Sub
 
                 Select Case DBMS
-                    Case Enums.eDBMS.MSSQLServer
+                    Case Enums.eDBMS.eSQLServer
                         Access.ExecuteScalar(_Connection, "DELETE FROM tblSession WHERE DATEDIFF(n,tblSession.SessionStart, GETDATE()) > 5 OR ID_License IN (SELECT ID_License FROM tblLicense WHERE LicenseValid=0)", 0, Nothing, True)
-                    Case Enums.eDBMS.Oracle
+                    Case Enums.eDBMS.eOracle
                         Access.ExecuteScalar(_Connection, "DELETE FROM tblSession WHERE (sysdate - tblSession.SessionStart) * 24 * 60 > 5 OR ID_License IN (SELECT ID_License FROM tblLicense WHERE LicenseValid=0)", 0, Nothing, True)
-                    Case Enums.eDBMS.PostgreSQL
+                    Case Enums.eDBMS.ePostGreSQL
                         Access.ExecuteScalar(_Connection, "DELETE FROM tblSession WHERE DateDiff('minute', tblSession.SessionStart::timestamp, now()::timestamp) > 5 OR ID_License IN (SELECT ID_License FROM tblLicense WHERE LicenseValid=0)", 0, Nothing, True)
                 End Select
 
@@ -122,13 +122,13 @@ Namespace Components
                 If Access.ExistField(_Connection, "tblSession", "SessionExclusive", Nothing) = True Then
 
                     Select Case DBMS
-                        Case Enums.eDBMS.MSSQLServer
+                        Case Enums.eDBMS.eSQLServer
                             Access.ExecuteScalar(_Connection, "DELETE FROM tblSession " &
                                                               "WHERE DataBaseName IN (SELECT DataBaseName FROM tblSession WHERE SessionExclusive=1) AND (SessionExclusive=0 OR SessionExclusive IS NULL)", 0, Nothing, True)
-                        Case Enums.eDBMS.Oracle
+                        Case Enums.eDBMS.eOracle
                             Access.ExecuteScalar(_Connection, "DELETE FROM tblSession " &
                                                               "WHERE DataBaseName IN (SELECT DataBaseName FROM tblSession WHERE SessionExclusive=1) AND SessionExclusive=0", 0, Nothing, True)
-                        Case Enums.eDBMS.PostgreSQL
+                        Case Enums.eDBMS.ePostGreSQL
                             Access.ExecuteScalar(_Connection, "DELETE FROM tblSession " &
                                                               "WHERE DataBaseName IN (SELECT DataBaseName FROM tblSession WHERE SessionExclusive=1) AND (SessionExclusive=0 OR SessionExclusive IS NULL)", 0, Nothing, True)
                     End Select
@@ -150,11 +150,11 @@ Namespace Components
                 If _ConnectionChecked = False Then Exit Sub
 
                 Select Case DBMS
-                    Case Enums.eDBMS.MSSQLServer
+                    Case Enums.eDBMS.eSQLServer
                         Access.ExecuteScalar(_Connection, "DELETE FROM tblImport WHERE DATEDIFF(n,tblImport.ImportStart, GETDATE()) > 5", 0, Nothing, True)
-                    Case Enums.eDBMS.Oracle
+                    Case Enums.eDBMS.eOracle
                         Access.ExecuteScalar(_Connection, "DELETE FROM tblImport WHERE (sysdate - tblImport.ImportStart) * 24 * 60 > 5", 0, Nothing, True)
-                    Case Enums.eDBMS.PostgreSQL
+                    Case Enums.eDBMS.ePostGreSQL
                         Access.ExecuteScalar(_Connection, "DELETE FROM tblImport WHERE DateDiff('minute', tblImport.ImportStart::timestamp, now()::timestamp) > 5", 0, Nothing, True)
                 End Select
 
@@ -180,11 +180,11 @@ Namespace Components
                 'Eine Datenbank mehrere Lizenzen vorgehalten werden. Zu beachten ist dabei der Titel und die Version.
 
                 Select Case DBMS
-                    Case Enums.eDBMS.MSSQLServer
+                    Case Enums.eDBMS.eSQLServer
                         dst = Access.GetDataSet(_Connection, "SELECT tblLicense.*,DateDiff(dd,NextSyncDate,getdate()) AS InValidDays FROM tblLicense WHERE AppTitle='" & AppTitle & "' AND AppEdition=" & CStr(AppEdition), 0, False, Nothing, True, 0)
-                    Case Enums.eDBMS.Oracle
+                    Case Enums.eDBMS.eOracle
                         dst = Access.GetDataSet(_Connection, "SELECT tblLicense.*,trunc(sysdate - NextSyncDate) AS InValidDays FROM tblLicense WHERE UPPER(AppTitle)=UPPER('" & AppTitle & "') AND AppEdition=" & CStr(AppEdition), 0, False, Nothing, True, 0)
-                    Case Enums.eDBMS.PostgreSQL
+                    Case Enums.eDBMS.ePostGreSQL
                         dst = Access.GetDataSet(_Connection, "SELECT tblLicense.*,DateDiff('day',NextSyncDate::timestamp,now()::timestamp) AS InValidDays FROM tblLicense WHERE UPPER(AppTitle)=UPPER('" & AppTitle & "') AND AppEdition=" & CStr(AppEdition), 0, False, Nothing, True, 0)
                 End Select
 
@@ -259,11 +259,11 @@ Namespace Components
 
             If oData.DBData_InValidDays > -1 Then
                 Select Case DBMS
-                    Case Enums.eDBMS.MSSQLServer
+                    Case Enums.eDBMS.eSQLServer
                         TmpDif = CInt(NZ(Access.ExecuteScalar(_Connection, "SELECT DateDiff(dd,LastSyncDate,getdate()) AS LastSyncDays FROM tblLicense WHERE AppTitle='" & AppTitle & "' AND AppEdition=" & CStr(AppEdition), 0, Nothing, True), 1))
-                    Case Enums.eDBMS.Oracle
+                    Case Enums.eDBMS.eOracle
                         TmpDif = CInt(NZ(Access.ExecuteScalar(_Connection, "SELECT trunc(sysdate - LastSyncDate) AS LastSyncDays FROM tblLicense WHERE UPPER(AppTitle)=UPPER('" & AppTitle & "') AND AppEdition=" & CStr(AppEdition), 0, Nothing, True), 1))
-                    Case Enums.eDBMS.PostgreSQL
+                    Case Enums.eDBMS.ePostGreSQL
                         TmpDif = CInt(NZ(Access.ExecuteScalar(_Connection, "SELECT DateDiff('day',LastSyncDate::timestamp,now()::timestamp) AS LastSyncDays FROM tblLicense WHERE UPPER(AppTitle)=UPPER('" & AppTitle & "') AND AppEdition=" & CStr(AppEdition), 0, Nothing, True), 1))
                 End Select
                 If TmpDif > 0 Then

@@ -192,7 +192,7 @@ Partial Public Class clsDataBaseLicense
       End If
 
       Select Case DBMS
-        Case Enums.eDBMS.SqlServer
+        Case Enums.eDBMS.eSQLServer
           Dim DomainName As String = ""
           ' CheckProperty holds the last query tried, so the rethrown exception names the step
           ' that failed.
@@ -231,7 +231,7 @@ Partial Public Class clsDataBaseLicense
           End If
           BldConnection.Append("DATABASE:" & DatabaseName & "|")
 
-        Case Enums.eDBMS.Oracle, Enums.eDBMS.Sqlite
+        Case Enums.eDBMS.eOracle, Enums.eDBMS.eSQLite
           BldConnection.Append("SERVER:" & ConnectionHost & "|")
           BldConnection.Append("DATABASE:" & ConnectionDataBase & "|")
 
@@ -278,7 +278,7 @@ Partial Public Class clsDataBaseLicense
       End If
 
       Select Case DBMS
-        Case Enums.eDBMS.SqlServer
+        Case Enums.eDBMS.eSQLServer
           'Hier wird bei SQL-Server die Seriennummer aus der Registry gelesen
           'Alle Versionsnummern sind unterschiedlich.
           For i As Integer = 90 To 200 Step 10
@@ -412,13 +412,13 @@ next_ii:
 
         ' A missing value becomes "", and "#" is still appended, so the empty check below does not
         ' trigger for Oracle.
-        Case Enums.eDBMS.Oracle
+        Case Enums.eDBMS.eOracle
           'Hier wird bei Oracle die Aktivierungsnummer der Datenbankinstanz gebildet
           strKey = clsGlobalFunctions.NZ(Access.DLookup(_Connection, "ACTIVATION#", "v$database", "", 0, Nothing, False), "").ToString
           BldProduct.Append(strKey.Trim & "#")
 
         ' The SQLite binding uses only host and database name, not the file path.
-        Case Enums.eDBMS.Sqlite
+        Case Enums.eDBMS.eSQLite
           'SQLite-Datenbankdateien können überall verschoben werden (wie eine Access-Datei)
           'Ab 23.02.2022: Pfad wird nicht mehr bei SQLite gecheckt, weil der Server auch beim Pfadwechsel resolutely bleiben soll.
           BldProduct.Append("SERVER:" & ConnectionHost & "|")

@@ -401,11 +401,11 @@ Partial Public Class clsDataBaseLicense
             Dim lngID_Import As Integer = CInt(NZ(Access.DLookup(_Connection, "ID_Import", "tblImport", "UPPER(DataBaseName)=UPPER('" & DataBaseName.Replace("'", "''").Trim.ToLower & "') AND UPPER(Username)=UPPER('" & UserName.Replace("'", "''").Trim & "')"), 0))
             If lngID_Import > 0 Then
                 Select Case DBMS
-                    Case eDBMS.Oracle
+                    Case eDBMS.eOracle
                         Access.Execute(_Connection, "UPDATE tblImport SET ImportStart=to_date('" & Now.ToString("dd.MM.yyyy HH:mm:ss") & "', 'dd.mm.yyyy hh24:mi:ss') WHERE ID_Import=" & lngID_Import)
-                    Case eDBMS.SqlServer
+                    Case eDBMS.eSQLServer
                         Access.Execute(_Connection, "UPDATE tblImport SET ImportStart=GETDATE() WHERE ID_Import=" & lngID_Import)
-                    Case eDBMS.PostgreSQL
+                    Case eDBMS.ePostGreSQL
                         Access.Execute(_Connection, "UPDATE tblImport SET ImportStart=now() WHERE ID_Import=" & lngID_Import)
                 End Select
                 Return True
@@ -436,13 +436,13 @@ Partial Public Class clsDataBaseLicense
             'Import starten, neuen Eintrag einfügen
             'Bei Access werden die Sessiondaten in der Applikation selbst gespeichert
             Select Case DBMS
-                Case eDBMS.SqlServer
+                Case eDBMS.eSQLServer
                     sSQL.Append("INSERT INTO tblImport (UserName, ImportStart, DataBaseName) VALUES (")
                     sSQL.Append("'" & UserName.Replace("'", "''").Trim & "',GETDATE(),'" & DataBaseName.Trim.ToLower.Replace("'", "''").Trim & "')")
-                Case eDBMS.Oracle
+                Case eDBMS.eOracle
                     sSQL.Append("INSERT INTO tblImport (UserName, ImportStart, DataBaseName) VALUES (")
                     sSQL.Append("'" & UserName.Replace("'", "''").Trim & "',to_date('" & Now.ToString("dd.MM.yyyy HH:mm:ss") & "', 'dd.mm.yyyy hh24:mi:ss'),'" & DataBaseName.Trim.ToLower.Replace("'", "''").Trim & "')")
-                Case eDBMS.PostgreSQL
+                Case eDBMS.ePostGreSQL
                     sSQL.Append("INSERT INTO tblImport (UserName, ImportStart, DataBaseName) VALUES (")
                     sSQL.Append("'" & UserName.Replace("'", "''").Trim & "',now(),'" & DataBaseName.Trim.ToLower.Replace("'", "''").Trim & "')")
             End Select

@@ -182,17 +182,17 @@ Namespace Components
                     ' when it is nonzero. A missing licence row is queried again on every access.
                     If _ID_License = Nothing Then
                         Select Case Access.DBMS(_Connection)
-                            Case eDBMS.MSSQL
+                            Case eDBMS.eSQLServer
                                 ' Single quotes in AppTitle are doubled so the title can sit
                                 ' inside a SQL string literal. AppEdition is an Integer, so it is
                                 ' appended without quotes.
                                 _ID_License = NZ(Access.DLookup(_Connection, "ID_License", "tblLicense", "AppTitle='" & Replace(AppTitle, "'", "''") & "' AND AppEdition=" & AppEdition, 0, Nothing, True), 0)
-                            Case eDBMS.Oracle
+                            Case eDBMS.eOracle
                                 ' Oracle and PostgreSQL compare both sides uppercased, so the
                                 ' title match ignores case there. The MSSQL branch compares
                                 ' directly and leaves case handling to the server collation.
                                 _ID_License = NZ(Access.DLookup(_Connection, "ID_License", "tblLicense", "UPPER(AppTitle)=UPPER('" & Replace(AppTitle, "'", "''") & "') AND AppEdition=" & AppEdition, 0, Nothing, True), 0)
-                            Case eDBMS.PostgreSQL
+                            Case eDBMS.ePostGreSQL
                                 _ID_License = NZ(Access.DLookup(_Connection, "ID_License", "tblLicense", "UPPER(AppTitle)=UPPER('" & Replace(AppTitle, "'", "''") & "') AND AppEdition=" & AppEdition, 0, Nothing, True), 0)
                             Case Else
                                 'Nothing
@@ -220,11 +220,11 @@ Namespace Components
                         ' _Acc if needed, so the _Acc.DLookup calls below never see an uncreated
                         ' field. The same order applies in Licensee and the date properties.
                         Select Case Access.DBMS(_Connection)
-                            Case eDBMS.MSSQL
+                            Case eDBMS.eSQLServer
                                 _GUID_License = NZ(_Acc.DLookup(_Connection, "GUID_License", "tblLicense", "AppTitle='" & Replace(AppTitle, "'", "''") & "' AND AppEdition=" & AppEdition, 0, Nothing, True), "").ToString
-                            Case eDBMS.Oracle
+                            Case eDBMS.eOracle
                                 _GUID_License = NZ(_Acc.DLookup(_Connection, "GUID_License", "tblLicense", "UPPER(AppTitle)=UPPER('" & Replace(AppTitle, "'", "''") & "') AND AppEdition=" & AppEdition, 0, Nothing, True), "").ToString
-                            Case eDBMS.PostgreSQL
+                            Case eDBMS.ePostGreSQL
                                 _GUID_License = NZ(_Acc.DLookup(_Connection, "GUID_License", "tblLicense", "UPPER(AppTitle)=UPPER('" & Replace(AppTitle, "'", "''") & "') AND AppEdition=" & AppEdition, 0, Nothing, True), "").ToString
                             Case Else
                                 'Nothing
@@ -245,11 +245,11 @@ Namespace Components
                     Return ""
                 Else
                     Select Case Access.DBMS(_Connection)
-                        Case eDBMS.MSSQL
+                        Case eDBMS.eSQLServer
                             Return NZ(_Acc.DLookup(_Connection, "Licensee", "tblLicense", "AppTitle='" & Replace(AppTitle, "'", "''") & "' AND AppEdition=" & AppEdition, 0, Nothing, True), "").ToString
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             Return NZ(_Acc.DLookup(_Connection, "Licensee", "tblLicense", "UPPER(AppTitle)=UPPER('" & Replace(AppTitle, "'", "''") & "') AND AppEdition=" & AppEdition, 0, Nothing, True), "").ToString
-                        Case eDBMS.PostgreSQL
+                        Case eDBMS.ePostGreSQL
                             Return NZ(_Acc.DLookup(_Connection, "Licensee", "tblLicense", "UPPER(AppTitle)=UPPER('" & Replace(AppTitle, "'", "''") & "') AND AppEdition=" & AppEdition, 0, Nothing, True), "").ToString
                         Case Else
                             'Nothing
@@ -279,13 +279,13 @@ Namespace Components
                     Return Nothing
                 Else
                     Select Case Access.DBMS(_Connection)
-                        Case eDBMS.MSSQL
+                        Case eDBMS.eSQLServer
                             ' This value is not cached, so every read runs a new lookup against
                             ' tblLicense.
                             Return DBValueToNullableDate(_Acc.DLookup(_Connection, "ValidityDate", "tblLicense", "AppTitle='" & Replace(AppTitle, "'", "''") & "' AND AppEdition=" & AppEdition, 0, Nothing, True), False)
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             Return DBValueToNullableDate(_Acc.DLookup(_Connection, "ValidityDate", "tblLicense", "UPPER(AppTitle)=UPPER('" & Replace(AppTitle, "'", "''") & "') AND AppEdition=" & AppEdition, 0, Nothing, True), False)
-                        Case eDBMS.PostgreSQL
+                        Case eDBMS.ePostGreSQL
                             Return DBValueToNullableDate(_Acc.DLookup(_Connection, "ValidityDate", "tblLicense", "UPPER(AppTitle)=UPPER('" & Replace(AppTitle, "'", "''") & "') AND AppEdition=" & AppEdition, 0, Nothing, True), False)
                         Case Else
                             ' Unsupported back ends report no date.
@@ -304,11 +304,11 @@ Namespace Components
                     Return Nothing
                 Else
                     Select Case Access.DBMS(_Connection)
-                        Case eDBMS.MSSQL
+                        Case eDBMS.eSQLServer
                             Return DBValueToNullableDate(_Acc.DLookup(_Connection, "NextSyncDate", "tblLicense", "AppTitle='" & Replace(AppTitle, "'", "''") & "' AND AppEdition=" & AppEdition, 0, Nothing, True), False)
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             Return DBValueToNullableDate(_Acc.DLookup(_Connection, "NextSyncDate", "tblLicense", "UPPER(AppTitle)=UPPER('" & Replace(AppTitle, "'", "''") & "') AND AppEdition=" & AppEdition, 0, Nothing, True), False)
-                        Case eDBMS.PostgreSQL
+                        Case eDBMS.ePostGreSQL
                             Return DBValueToNullableDate(_Acc.DLookup(_Connection, "NextSyncDate", "tblLicense", "UPPER(AppTitle)=UPPER('" & Replace(AppTitle, "'", "''") & "') AND AppEdition=" & AppEdition, 0, Nothing, True), False)
                         Case Else
                             Return Nothing
@@ -326,11 +326,11 @@ Namespace Components
                     Return Nothing
                 Else
                     Select Case Access.DBMS(_Connection)
-                        Case eDBMS.MSSQL
+                        Case eDBMS.eSQLServer
                             Return DBValueToNullableDate(_Acc.DLookup(_Connection, "LastSyncDate", "tblLicense", "AppTitle='" & Replace(AppTitle, "'", "''") & "' AND AppEdition=" & AppEdition, 0, Nothing, True), False)
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             Return DBValueToNullableDate(_Acc.DLookup(_Connection, "LastSyncDate", "tblLicense", "UPPER(AppTitle)=UPPER('" & Replace(AppTitle, "'", "''") & "') AND AppEdition=" & AppEdition, 0, Nothing, True), False)
-                        Case eDBMS.PostgreSQL
+                        Case eDBMS.ePostGreSQL
                             Return DBValueToNullableDate(_Acc.DLookup(_Connection, "LastSyncDate", "tblLicense", "UPPER(AppTitle)=UPPER('" & Replace(AppTitle, "'", "''") & "') AND AppEdition=" & AppEdition, 0, Nothing, True), False)
                         Case Else
                             Return Nothing
@@ -408,10 +408,10 @@ Namespace Components
                     ' For Oracle, the instance and database values are shown under the labels SID
                     ' and Schema.
                     Select Case DBMS
-                        Case eDBMS.MSSQL, eDBMS.PostgreSQL
+                        Case eDBMS.eSQLServer, eDBMS.ePostGreSQL
                             status.Append("Datenbank-Instance: " & ConnectionInstance & vbNewLine)
                             status.Append("Datenbank-Name: " & ConnectionDataBase & vbNewLine)
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             status.Append("SID: " & ConnectionInstance & vbNewLine)
                             status.Append("Schema: " & ConnectionDataBase & vbNewLine)
                         Case Else

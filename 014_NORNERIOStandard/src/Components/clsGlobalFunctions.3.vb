@@ -698,7 +698,7 @@ Partial Public Class clsGlobalFunctions
 	Public Shared Function GetBundeslandWappen(ByVal Bundesland As NORNERIO.Standard.BaseClasses.Enums.eBundeslaender) As Image
 
 		Select Case Bundesland
-			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.BadenWürttemberg
+			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Baden_Wuerttemberg
 				Return My.Resources._20001
 
 			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Bayern
@@ -722,16 +722,16 @@ Partial Public Class clsGlobalFunctions
 			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Hessen
 				Return My.Resources._20006
 
-			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.MecklenburgVorpommern
+			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Mecklenburg_Vorpommern
 				Return My.Resources._20007
 
 			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Niedersachsen
 				Return My.Resources._20008
 
-			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.NordrheinWestfalen
+			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Nordrhein_Westfalen
 				Return My.Resources._20009
 
-			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.RheinlandPfalz
+			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Rheinland_Pfalz
 				Return My.Resources._20010
 
 			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Saarland
@@ -740,10 +740,10 @@ Partial Public Class clsGlobalFunctions
 			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Sachsen
 				Return My.Resources._20012
 
-			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.SachsenAnhalt
+			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Sachsen_Anhalt
 				Return My.Resources._20013
 
-			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.SchleswigHolstein
+			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Schleswig_Holstein
 				Return My.Resources._20014
 
 			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Thüringen
@@ -763,7 +763,7 @@ Partial Public Class clsGlobalFunctions
 	Public Shared Function GetBundeslandNameAscii(ByVal Bundesland As NORNERIO.Standard.BaseClasses.Enums.eBundeslaender) As String
 
 		Select Case Bundesland
-			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.BadenWürttemberg
+			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Baden_Wuerttemberg
 				Return "baden-wuerttemberg"
 
 			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Bayern
@@ -787,16 +787,16 @@ Partial Public Class clsGlobalFunctions
 			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Hessen
 				Return "hessen"
 
-			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.MecklenburgVorpommern
+			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Mecklenburg_Vorpommern
 				Return "mecklenburg-vorpommern"
 
 			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Niedersachsen
 				Return "niedersachsen"
 
-			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.NordrheinWestfalen
+			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Nordrhein_Westfalen
 				Return "nordrhein-westfalen"
 
-			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.RheinlandPfalz
+			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Rheinland_Pfalz
 				Return "rheinland-pfalz"
 
 			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Saarland
@@ -805,10 +805,10 @@ Partial Public Class clsGlobalFunctions
 			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Sachsen
 				Return "sachsen"
 
-			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.SachsenAnhalt
+			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Sachsen_Anhalt
 				Return "sachsen-anhalt"
 
-			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.SchleswigHolstein
+			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Schleswig_Holstein
 				Return "schleswig-holstein"
 
 			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Thüringen
@@ -827,7 +827,7 @@ Partial Public Class clsGlobalFunctions
 	Public Shared Function GetBundeslandName(ByVal Bundesland As NORNERIO.Standard.BaseClasses.Enums.eBundeslaender) As String
 
 		Select Case Bundesland
-			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.BadenWürttemberg
+			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Baden_Wuerttemberg
 				Return "Baden-Württemberg"
 
 			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Bayern
@@ -851,16 +851,16 @@ Partial Public Class clsGlobalFunctions
 			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Hessen
 				Return "Hessen"
 
-			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.MecklenburgVorpommern
+			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Mecklenburg_Vorpommern
 				Return "Mecklenburg-Vorpommern"
 
 			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Niedersachsen
 				Return "Niedersachsen"
 
-			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.NordrheinWestfalen
+			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Nordrhein_Westfalen
 				Return "Nordrhein-Westfalen"
 
-			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.RheinlandPfalz
+			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Rheinland_Pfalz
 				Return "Rheinland-Pfalz"
 
 			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Saarland
@@ -869,10 +869,10 @@ Partial Public Class clsGlobalFunctions
 			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Sachsen
 				Return "Sachsen"
 
-			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.SachsenAnhalt
+			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Sachsen_Anhalt
 				Return "Sachsen-Anhalt"
 
-			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.SchleswigHolstein
+			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Schleswig_Holstein
 				Return "Schleswig-Holstein"
 
 			Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Thüringen

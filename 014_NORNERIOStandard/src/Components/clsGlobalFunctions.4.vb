@@ -30,10 +30,10 @@ Partial Public Class clsGlobalFunctions
 
         Select Case Bundesland
 
-            Case eBundeslaender.AUSWÄRTIG
+            Case eBundeslaender.AWZone
                 Return "AW"
 
-            Case eBundeslaender.BADEN_WÜRTTEMBERG
+            Case eBundeslaender.Baden_Wuerttemberg
                 Return "BW"
 
             Case eBundeslaender.BAYERN
@@ -188,7 +188,7 @@ Partial Public Class clsGlobalFunctions
 
     ''' <summary>
     ''' A Nothing connection returns Nothing. That becomes the enum's zero value, which is not
-    ''' necessarily eDBMS.Unknown.
+    ''' necessarily eDBMS.eUnbekannt.
     ''' </summary>
     Public Shared Function DBMS(Connection As Object) As eDBMS
 
@@ -204,75 +204,75 @@ Partial Public Class clsGlobalFunctions
             If CON_Provider = "Microsoft.Jet.OLEDB.4.0".ToLower OrElse CON_Provider = "Microsoft.ACE.OLEDB.12.0".ToLower Then
 
                 If Con.ConnectionString.ToLower.Contains("dBase IV".ToLower) Then
-                    Return eDBMS.DBASE
+                    Return eDBMS.eDBase
                 Else
-                    Return eDBMS.Access
+                    Return eDBMS.eAccess
                 End If
 
             ElseIf CON_Provider = "Microsoft.SQLSERVER.CE.OLEDB.3.5".ToLower Then
 
-                Return eDBMS.SqlServerCE
+                Return eDBMS.eSQLServerCompact
 
             ElseIf CON_Provider = "Microsoft.SQLSERVER.CE.OLEDB.4.0".ToLower Then
 
-                Return eDBMS.SqlServerCE
+                Return eDBMS.eSQLServerCompact
 
             ElseIf CON_Provider = "SQLOLEDB.1".ToLower Then
 
-                Return eDBMS.MSSql
+                Return eDBMS.eSQLServer
 
             ElseIf CON_Provider = "SQLNCLI.1".ToLower Then
 
-                Return eDBMS.MSSql
+                Return eDBMS.eSQLServer
 
             ElseIf CON_Provider = "SQLNCLI10.1".ToLower Then
 
-                Return eDBMS.MSSql
+                Return eDBMS.eSQLServer
 
             ElseIf CON_Provider = "OraOLEDB.Oracle.1".ToLower Then
 
-                Return eDBMS.Oracle
+                Return eDBMS.eOracle
 
             Else
 
                 ' If no exact provider name matched, substrings are tried in this order. A
                 ' provider containing "oracle" wins over the later checks.
-                If Con.Provider.ToString.ToLower.Contains("oracle") Then Return eDBMS.Oracle
-                If Con.Provider.ToString.ToLower.Contains("sqloledb") Then Return eDBMS.MSSql
-                If Con.Provider.ToString.ToLower.Contains("sqlncli") Then Return eDBMS.MSSql
-                If Con.Provider.ToString.ToLower.Contains("jet") Then Return eDBMS.Access
+                If Con.Provider.ToString.ToLower.Contains("oracle") Then Return eDBMS.eOracle
+                If Con.Provider.ToString.ToLower.Contains("sqloledb") Then Return eDBMS.eSQLServer
+                If Con.Provider.ToString.ToLower.Contains("sqlncli") Then Return eDBMS.eSQLServer
+                If Con.Provider.ToString.ToLower.Contains("jet") Then Return eDBMS.eAccess
 
-                Return eDBMS.Unknown
+                Return eDBMS.eUnbekannt
 
             End If
 
         ElseIf TypeOf (Connection) Is SqlClient.SqlConnection Then
 
-            Return eDBMS.MSSql
+            Return eDBMS.eSQLServer
 
         ElseIf TypeOf (Connection) Is SqlServerCe.SqlCeConnection Then
 
-            Return eDBMS.SqlServerCE
+            Return eDBMS.eSQLServerCompact
 
         ElseIf TypeOf (Connection) Is Oracle.ManagedDataAccess.Client.OracleConnection Then
 
-            Return eDBMS.Oracle
+            Return eDBMS.eOracle
 
         ElseIf TypeOf (Connection) Is MySqlConnection Then
 
-            Return eDBMS.MySQL
+            Return eDBMS.eMySQL
 
         ElseIf TypeOf (Connection) Is NpgsqlConnection Then
 
-            Return eDBMS.PostgreSQL
+            Return eDBMS.ePostGreSQL
 
         ElseIf TypeOf (Connection) Is SQLite.SQLiteConnection Then
 
-            Return eDBMS.SQLite
+            Return eDBMS.eSQLite
 
         Else
 
-            Return eDBMS.Unknown
+            Return eDBMS.eUnbekannt
 
         End If
 
@@ -537,7 +537,7 @@ Partial Public Class clsGlobalFunctions
             If DBValue.GetType.FullName.Trim.ToLower = "System.Int32".ToLower Then Return CInt(DBValue)
 
             Dim Out As Integer
-            If Integer.TryParse(Convert.ToString(DBValue), Globalization.NumberStyles.Any, Globalization.NumberFormatInfo.CurrentInfo, Out) Then
+            If Integer.TryParse(Convert.ToString(DBValue), System.Globalization.NumberStyles.Any, System.Globalization.NumberFormatInfo.CurrentInfo, Out) Then
                 Return Out
             End If
 
@@ -563,7 +563,7 @@ Partial Public Class clsGlobalFunctions
 
             Dim Out As Integer
 
-            If Not Integer.TryParse(Convert.ToString(DBValue), Globalization.NumberStyles.Any, Globalization.NumberFormatInfo.CurrentInfo, Out) Then
+            If Not Integer.TryParse(Convert.ToString(DBValue), System.Globalization.NumberStyles.Any, System.Globalization.NumberFormatInfo.CurrentInfo, Out) Then
                 Return 0
             End If
 
@@ -654,7 +654,7 @@ Partial Public Class clsGlobalFunctions
 
             Dim Out As Double
 
-            If Not Double.TryParse(Convert.ToString(DBValue), Globalization.NumberStyles.Any, Globalization.NumberFormatInfo.CurrentInfo, Out) Then
+            If Not Double.TryParse(Convert.ToString(DBValue), System.Globalization.NumberStyles.Any, System.Globalization.NumberFormatInfo.CurrentInfo, Out) Then
                 Return 0
             End If
 
@@ -677,7 +677,7 @@ Partial Public Class clsGlobalFunctions
 
             Dim Out As Double
 
-            If Not Double.TryParse(DBValue.ToString, Globalization.NumberStyles.Any, Globalization.NumberFormatInfo.CurrentInfo, Out) Then
+            If Not Double.TryParse(DBValue.ToString, System.Globalization.NumberStyles.Any, System.Globalization.NumberFormatInfo.CurrentInfo, Out) Then
                 Return Nothing
             End If
 

@@ -285,9 +285,9 @@ Namespace Components
                     sStringToSend = sStringToSend.Replace("'", "''").Replace("´", "''")
 
                     Select Case DBMS
-                        Case Enums.eDBMS.MySQL
+                        Case Enums.eDBMS.eMySQL
                             sStringToSend = sStringToSend.Replace("\", "\\")
-                        Case Enums.eDBMS.Oracle
+                        Case Enums.eDBMS.eOracle
                             If sStringToSend.ToString.Contains("&") = True Then
                                 sStringToSend = sStringToSend.ToString.Replace("&", "'||'&'||'")
                                 If sStringToSend.ToString.StartsWith("'||'&") Then
@@ -303,9 +303,9 @@ Namespace Components
                     '22.1.2019
                     If IsUnicodeField = True Then
                         Select Case DBMS
-                            Case Enums.eDBMS.SQLServer2000
+                            Case Enums.eDBMS.eSQLServer
                                 Return "N'" & sStringToSend & "'"
-                            Case Enums.eDBMS.Oracle, Enums.eDBMS.Postgres
+                            Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
                                 Return "N'" & sStringToSend & "'"
                             Case Else
                                 Return "'" & sStringToSend & "'"
@@ -350,42 +350,42 @@ Namespace Components
             End If
 
             Select Case objClsAccess.DBMS(Connection)
-                Case Enums.eDBMS.MicrosoftAccess
+                Case Enums.eDBMS.eAccess
                     'Jetzt als dateWithtTiem oder als datum
                     If Datum.Hour > 0 Or Datum.Minute > 0 Or Datum.Second > 0 Or UseAsDateTime = True Then
                         Return "#" & Datum.Month & "/" & Datum.Day & "/" & Datum.Year & " " & Datum.ToString("HH:mm:ss") & "#"
                     Else
                         Return "#" & Datum.Month & "/" & Datum.Day & "/" & Datum.Year & "#"
                     End If
-                Case Enums.eDBMS.MicrosoftSQLServerCompact
+                Case Enums.eDBMS.eSQLServerCompact
                     'Jetzt als dateWithtTiem oder als datum
                     If Datum.Hour > 0 Or Datum.Minute > 0 Or Datum.Second > 0 Or UseAsDateTime = True Then
                         Return "'" & Datum.Month & "/" & Datum.Day & "/" & Datum.Year & " " & Datum.ToString("HH:mm:ss") & "'"
                     Else
                         Return "'" & Datum.Month & "/" & Datum.Day & "/" & Datum.Year & "'"
                     End If
-                Case Enums.eDBMS.SQLServer2000
+                Case Enums.eDBMS.eSQLServer
                     'Jetzt als dateWithtTiem oder als datum
                     If Datum.Hour > 0 Or Datum.Minute > 0 Or Datum.Second > 0 Or UseAsDateTime = True Then
                         Return "CONVERT(DATETIME, '" & Datum.ToString("yyyy-MM-dd HH:mm:ss") & "', 20)"
                     Else
                         Return "CONVERT(DATE, '" & Datum.ToString("yyyy-MM-dd") & "', 102)"
                     End If
-                Case Enums.eDBMS.Oracle
+                Case Enums.eDBMS.eOracle
                     'Jetzt als dateWithtTiem oder als datum
                     If Datum.Hour > 0 Or Datum.Minute > 0 Or Datum.Second > 0 Or UseAsDateTime = True Then
                         Return "to_date('" & Datum.ToString("dd.MM.yyyy HH:mm:ss") & "','dd.mm.yyyy hh24:mi:ss')"
                     Else
                         Return "to_date('" & Datum.ToString("dd.MM.yyyy") & "','dd.mm.yyyy')"
                     End If
-                Case Enums.eDBMS.Postgres
+                Case Enums.eDBMS.ePostGreSQL
                     'Jetzt als dateWithtTiem oder als datum
                     If Datum.Hour > 0 Or Datum.Minute > 0 Or Datum.Second > 0 Or UseAsDateTime = True Then
                         Return "to_timestamp('" & Datum.ToString("dd.MM.yyyy HH:mm:ss") & "','dd.mm.yyyy hh24:mi:ss')"
                     Else
                         Return "to_date('" & Datum.ToString("dd.MM.yyyy") & "','dd.mm.yyyy')"
                     End If
-                Case Enums.eDBMS.SQLite
+                Case Enums.eDBMS.eSQLite
                     If Datum.Hour > 0 Or Datum.Minute > 0 Or Datum.Second > 0 Or UseAsDateTime = True Then
                         Return "'" & Datum.ToString("yyyy-MM-ddTHH:mm:ss.FFF") & "'"
                     Else
@@ -447,19 +447,19 @@ Namespace Components
 
         Public Shared Function FormatGUID(ByVal sGUID As String, ByVal Connection As Object, Optional ByVal Seperator As String = ",", Optional ByVal SetNULLValue As Boolean = True) As String
             If TypeOf Connection Is SqlClient.SqlConnection Then
-                Return FormatGUID(sGUID, Enums.eDBMS.SQLServer2000, Seperator, SetNULLValue)
+                Return FormatGUID(sGUID, Enums.eDBMS.eSQLServer, Seperator, SetNULLValue)
             ElseIf TypeOf Connection Is OracleConnection Then
-                Return FormatGUID(sGUID, Enums.eDBMS.Oracle, Seperator, SetNULLValue)
+                Return FormatGUID(sGUID, Enums.eDBMS.eOracle, Seperator, SetNULLValue)
             ElseIf TypeOf Connection Is SqlServerCe.SqlCeConnection Then
-                Return FormatGUID(sGUID, Enums.eDBMS.MicrosoftSQLServerCompact, Seperator, SetNULLValue)
+                Return FormatGUID(sGUID, Enums.eDBMS.eSQLServerCompact, Seperator, SetNULLValue)
 
             ElseIf TypeOf Connection Is Npgsql.NpgsqlConnection Then
-                Return FormatGUID(sGUID, Enums.eDBMS.Postgres, Seperator, SetNULLValue)
+                Return FormatGUID(sGUID, Enums.eDBMS.ePostGreSQL, Seperator, SetNULLValue)
 
 
             ElseIf TypeOf Connection Is MySql.Data.MySqlClient.MySqlConnection Then
 
-                Return FormatGUID(sGUID, Enums.eDBMS.MySQL, Seperator, SetNULLValue)
+                Return FormatGUID(sGUID, Enums.eDBMS.eMySQL, Seperator, SetNULLValue)
 
             ElseIf TypeOf Connection Is OleDb.OleDbConnection Then
                 Return FormatGUID(sGUID, DBMS(Connection), Seperator, SetNULLValue)
@@ -511,12 +511,12 @@ Namespace Components
                 End If
 
                 Select Case oDBMS
-                    Case Enums.eDBMS.MicrosoftAccess
+                    Case Enums.eDBMS.eAccess
                         sDummy = "{" & sDummy & "}"
 
-                    Case Enums.eDBMS.SQLServer2000
+                    Case Enums.eDBMS.eSQLServer
                         sDummy = "'" & sDummy & "'"
-                    Case Enums.eDBMS.MicrosoftSQLServerCompact
+                    Case Enums.eDBMS.eSQLServerCompact
                         sDummy = "'" & sDummy & "'"
 
                     Case Else
@@ -695,7 +695,7 @@ Namespace Components
             sGUID = FormatGUID_Std(sGUID)
 
             Select Case oDBMS
-                Case Enums.eDBMS.Oracle
+                Case Enums.eDBMS.eOracle
                     If sGUID Is Nothing Then
                         Return "NULL"
                     ElseIf sGUID = "" Then

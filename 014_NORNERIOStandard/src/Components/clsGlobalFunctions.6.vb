@@ -454,7 +454,7 @@ Partial Public Class clsGlobalFunctions
         Dim iLastEnd As Integer = -1
 
         Select Case nDBMS
-            Case Enums.eDBMS.NONE_SET_Or_UNKNOWN
+            Case Enums.eDBMS.eUnbekannt
                 Return
             Case Else ' Dezidiert
         End Select
@@ -485,11 +485,11 @@ Partial Public Class clsGlobalFunctions
             sFound = sSQL.Substring(iStart, iLastEnd - iStart).Trim
 
             Select Case nDBMS
-                Case Enums.eDBMS.MSSQLServer, Enums.eDBMS.ODBC
+                Case Enums.eDBMS.eSQLServer, DBMSOther.ODBC
                     sFound = sFound.Replace("AS '", "AS [")
                     sFound &= "]"
 
-                Case Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+                Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
                     sFound = sFound.Replace("AS '", "AS """)
                     sFound &= """"
 
@@ -520,7 +520,7 @@ Partial Public Class clsGlobalFunctions
         DB = DBMS(Connection)
 
         Select Case DB
-            Case Enums.eDBMS.NONE_SET_Or_UNKNOWN
+            Case Enums.eDBMS.eUnbekannt
                 Return
             Case Else ' Dezidiert
         End Select
@@ -537,7 +537,7 @@ Partial Public Class clsGlobalFunctions
         DB = DBMS(Connection)
 
         Select Case DB
-            Case Enums.eDBMS.NONE_SET_Or_UNKNOWN
+            Case Enums.eDBMS.eUnbekannt
                 Return
             Case Else ' Dezidiert
         End Select

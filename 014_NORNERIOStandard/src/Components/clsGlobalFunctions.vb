@@ -11,7 +11,7 @@ Partial Public Class clsGlobalFunctions
 
     Private Declare Ansi Function SHMessageBoxCheck Lib "shlwapi" Alias "#185" (ByVal hWnd As IntPtr, ByVal MsgBoxText As String, ByVal MsgBoxTitle As String, ByVal MsgBoxStyle As MsgBoxStyle, ByVal iDefault As Integer, ByVal lpszId As String) As Integer
 
-    Public Shared Sub AppendToStringBuilder(oSB As Text.StringBuilder, Value As String, Optional Separator As String = ", ", Optional Praefix As String = "")
+    Public Shared Sub AppendToStringBuilder(oSB As System.Text.StringBuilder, Value As String, Optional Separator As String = ", ", Optional Praefix As String = "")
         If oSB Is Nothing Then Exit Sub
         If Value.Trim = "" Then Exit Sub
         If oSB.Length > 0 Then oSB.Append(Separator)
@@ -57,12 +57,12 @@ Partial Public Class clsGlobalFunctions
     Public Shared Function GetExceptionText(ByRef exc As Exception) As String
         Dim myStackTrace As New StackTrace()
         Dim oAccess As New NORNERIO.Standard.Components.clsAccess
-        Dim exText As New Text.StringBuilder
+        Dim exText As New System.Text.StringBuilder
         Dim StackTrace As String = ""
         Dim querySQL As String = ""
 
-        Dim stackList As New Text.StringBuilder
-        Dim CallStackList As New Text.StringBuilder
+        Dim stackList As New System.Text.StringBuilder
+        Dim CallStackList As New System.Text.StringBuilder
         Dim found As Boolean = False
         Dim exTemp As Exception = exc
         Dim Zeilen As String()

@@ -578,7 +578,7 @@ Namespace Components
                 ' Checked after the progress window is shown; the early return still closes it in
                 ' Finally.
                 Select Case Access.DBMS(_Connection)
-                    Case eDBMS.Access, eDBMS.AccessACE, eDBMS.Oracle, eDBMS.SQLServer
+                    Case eDBMS.eAccess, eDBMS.eAccess, eDBMS.eOracle, eDBMS.eSQLServer
 
                     Case Else
                         Return False
@@ -594,11 +594,11 @@ Namespace Components
 
                         strSBQNew = New Text.StringBuilder
                         Select Case Access.DBMS(_Connection)
-                            Case eDBMS.AccessACE, eDBMS.Access
+                            Case eDBMS.eAccess, eDBMS.eAccess
                                 ' Rows are read in batches of at most 10000, each starting after
                                 ' the last key read.
                                 strSBQNew.Append("SELECT TOP 10000 " & strAktKeyField)
-                            Case eDBMS.SQLServerCE
+                            Case eDBMS.eSQLServerCompact
                                 strSBQNew.Append("SELECT TOP (10000) " & strAktKeyField)
                             Case Else
                                 strSBQNew.Append("SELECT " & strAktKeyField)
@@ -621,9 +621,9 @@ Namespace Components
                                     strSQL = strSQL & " WHERE " & strAktKeyField & " > " & clsGlobalFunctions.FormatGUID(strKeyValue, _Connection, ",", True)
                                 End If
                                 Select Case Access.DBMS(_Connection)
-                                    Case eDBMS.AccessACE, eDBMS.Access
+                                    Case eDBMS.eAccess, eDBMS.eAccess
                                         strSQL = strSQL & " ORDER BY " & strAktKeyField
-                                    Case eDBMS.Oracle
+                                    Case eDBMS.eOracle
                                         If strKeyValue.Trim <> "" Then
                                             strSQL = strSQL & " AND ROWNUM < 10001 ORDER BY " & strAktKeyField
                                         Else
@@ -634,10 +634,10 @@ Namespace Components
                             Else
                                 strSQL = strSQL & " WHERE " & strAktKeyField & " > " & intKeyValue
                                 Select Case Access.DBMS(_Connection)
-                                    Case eDBMS.AccessACE, eDBMS.Access
+                                    Case eDBMS.eAccess, eDBMS.eAccess
 
                                         strSQL = strSQL & " ORDER BY " & strAktKeyField
-                                    Case eDBMS.Oracle
+                                    Case eDBMS.eOracle
 
                                         strSQL = strSQL & " AND ROWNUM < 10001 ORDER BY " & strAktKeyField
 

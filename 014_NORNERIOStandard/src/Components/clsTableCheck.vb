@@ -207,7 +207,7 @@ Public Class clsTableCheck
                             SQLFields.Append("ALTER TABLE " & _TableName & " ")
                             ' SQL Server Compact gets "ADD COLUMN", every other DBMS gets "ADD".
                             Select Case objAccess.DBMS(Connection)
-                                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLServerCompact
+                                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServerCompact
                                     SQLFields.Append("ADD COLUMN ")
                                 Case Else
                                     SQLFields.Append("ADD ")

@@ -22,7 +22,7 @@ Namespace Components
         Public SQLServiceName As String = ""
         Public ProviderName As String = ""
         Public SearchPath As String = ""
-        Public DBMS As Enums.eDBMS = Enums.eDBMS.Undefiniert
+        Public DBMS As Enums.eDBMS = Enums.eDBMS.eUnbekannt
         Private Sub ClearData()
             UDLContent = ""
             DataSource = ""
@@ -38,7 +38,7 @@ Namespace Components
             ProviderName = ""
             SearchPath = ""
             Port = ""
-            DBMS = Enums.eDBMS.Undefiniert
+            DBMS = Enums.eDBMS.eUnbekannt
         End Sub
 
         ''' <summary>
@@ -51,10 +51,10 @@ Namespace Components
             End Get
         End Property
 
-        Private Function GetConnectionString(ByVal ExcludeProvider As Boolean, ByVal MaskPassword As Boolean) As String
+        Public Function GetConnectionString(ByVal ExcludeProvider As Boolean, ByVal MaskPassword As Boolean) As String
             Dim _Builder As System.Text.StringBuilder = New System.Text.StringBuilder
             Select Case DBMS
-                Case Enums.eDBMS.MYsql
+                Case Enums.eDBMS.eMySQL
                     ' MySQL returns the stored text unchanged, so neither flag has any effect for
                     ' it.
                     Return UDLContent
@@ -67,7 +67,7 @@ Namespace Components
             End If
             ' Data Source
             Select Case DBMS
-                Case Enums.eDBMS.MSSQL
+                Case Enums.eDBMS.eSQLServer
                     If DataSource.Trim = "" Then
                     Else
                         _Builder.Append("Data Source=" & DataSource & ";")
@@ -99,7 +99,7 @@ Namespace Components
                     End If
                 ' Oracle gets no catalog entry; User ID carries its own Persist Security Info
                 ' entry.
-                Case Enums.eDBMS.Oracle
+                Case Enums.eDBMS.eOracle
                     If DataSource.Trim = "" Then
                     Else
                         _Builder.Append("Data Source=" & DataSource & ";")
@@ -124,7 +124,7 @@ Namespace Components
                         End If
                     End If
                 ' PostgreSQL uses Host, Database and Username instead of the generic key names.
-                Case Enums.eDBMS.PostgreSQL
+                Case Enums.eDBMS.ePostGreSQL
                     If DataSource.Trim = "" Then
                     Else
                         _Builder.Append("Host=" & DataSource & ";")
@@ -173,11 +173,11 @@ Namespace Components
 
         Public Function FromUDLContent(ByVal sUDLContent As String) As Boolean
             ' Marks the text as UDL content, so it is kept in UDLContent after decryption.
-            Return FromContent(sUDLContent, BaseClasses.Enums.eDBMS.Undefiniert, True)
+            Return FromContent(sUDLContent, BaseClasses.Enums.eDBMS.eUnbekannt, True)
         End Function
 
         Public Function FromConnectionString(ByVal sConnectionString As String) As Boolean
-            Return FromContent(sConnectionString, BaseClasses.Enums.eDBMS.Undefiniert, False)
+            Return FromContent(sConnectionString, BaseClasses.Enums.eDBMS.eUnbekannt, False)
         End Function
 
         Public Function FromData(ByVal Data As String) As Boolean
@@ -242,7 +242,7 @@ Namespace Components
             ' the plain text.
             If sContent.ToLower.StartsWith("Encrypted|".ToLower) Then
                 sContent = sContent.Substring(10)
-                sContent = Global.NORNERIO.Standard.BaseClasses.clsGlobalFunctions.Decrypt(sContent.Trim)
+                sContent = Global.NORNERIO.Standard.Components.clsGlobalFunctions.Decrypt(sContent.Trim)
             End If
             If IsFromUDLFile Then
                 UDLContent = sContent
@@ -267,9 +267,9 @@ Namespace Components
             ' MySQL or PostgreSQL connection without a Provider key still reaches its own parser.
             If ProviderName.Trim = ""
                 Select case DBMS
-                Case Enums.eDBMS.MYsql
+                Case Enums.eDBMS.eMySQL
                      ProviderName="MySQL"   
-                Case Enums.eDBMS.PostgreSQL
+                Case Enums.eDBMS.ePostGreSQL
                     ProviderName="NPGSQL"
                 End Select
             End If
@@ -381,7 +381,7 @@ Namespace Components
                     _Len = _End - _Start - 5
                     Port = sContent.Substring(_Start + 5, _Len).Trim()
                     ' A port that is not a number is dropped, so it never reaches a built string.
-                    If clsGlobalFunctions.IsNumber(Port) = False Then
+                    If Global.NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Port) = False Then
                         Port = ""
                     End If
                 End If
@@ -454,49 +454,49 @@ Namespace Components
 
 
             ' A DBMS given by the caller wins; the text is only inspected when none was given.
-            If Not DBMS = Enums.eDBMS.Undefiniert Then
+            If Not DBMS = Enums.eDBMS.eUnbekannt Then
                 ' DBMS ist vorgegeben
                 Me.DBMS = DBMS
             End If
             ' Welches DBMS ist es denn ?
-            If Me.DBMS = Enums.eDBMS.Undefiniert Then
+            If Me.DBMS = Enums.eDBMS.eUnbekannt Then
                 ' Only the exact provider "SQLOLEDB.1" is mapped here; other spellings fall
                 ' through to the text search below.
                 Select Case ProviderName.ToUpper.Trim
                     Case "SQLOLEDB.1"
-                        Me.DBMS = Enums.eDBMS.MSSQL
+                        Me.DBMS = Enums.eDBMS.eSQLServer
                 End Select
             End If
             ' These tests run in this order and the first hit wins. Each one searches the whole
             ' text, values included, so a marker inside a host or catalog name also counts.
-            If Me.DBMS = Enums.eDBMS.Undefiniert And sContent.ToLower.Contains("ora") Then Me.DBMS = Enums.eDBMS.Oracle
-            If Me.DBMS = Enums.eDBMS.Undefiniert And sContent.ToLower.Contains("oracle") Then Me.DBMS = Enums.eDBMS.Oracle
-            If Me.DBMS = Enums.eDBMS.Undefiniert And sContent.ToLower.Contains("sqlncli") Then Me.DBMS = Enums.eDBMS.MSSQL
-            If Me.DBMS = Enums.eDBMS.Undefiniert And sContent.ToLower.Contains("sqloledb") Then Me.DBMS = Enums.eDBMS.MSSQL
-            If Me.DBMS = Enums.eDBMS.Undefiniert And sContent.ToLower.Contains("initial catalog") Then Me.DBMS = Enums.eDBMS.MSSQL
-            If Me.DBMS = Enums.eDBMS.Undefiniert And sContent.ToLower.Contains("npgsql") Then Me.DBMS = Enums.eDBMS.PostgreSQL
-            If Me.DBMS = Enums.eDBMS.Undefiniert And sContent.ToLower.Contains("mysql") Then Me.DBMS = Enums.eDBMS.MYsql
+            If Me.DBMS = Enums.eDBMS.eUnbekannt And sContent.ToLower.Contains("ora") Then Me.DBMS = Enums.eDBMS.eOracle
+            If Me.DBMS = Enums.eDBMS.eUnbekannt And sContent.ToLower.Contains("oracle") Then Me.DBMS = Enums.eDBMS.eOracle
+            If Me.DBMS = Enums.eDBMS.eUnbekannt And sContent.ToLower.Contains("sqlncli") Then Me.DBMS = Enums.eDBMS.eSQLServer
+            If Me.DBMS = Enums.eDBMS.eUnbekannt And sContent.ToLower.Contains("sqloledb") Then Me.DBMS = Enums.eDBMS.eSQLServer
+            If Me.DBMS = Enums.eDBMS.eUnbekannt And sContent.ToLower.Contains("initial catalog") Then Me.DBMS = Enums.eDBMS.eSQLServer
+            If Me.DBMS = Enums.eDBMS.eUnbekannt And sContent.ToLower.Contains("npgsql") Then Me.DBMS = Enums.eDBMS.ePostGreSQL
+            If Me.DBMS = Enums.eDBMS.eUnbekannt And sContent.ToLower.Contains("mysql") Then Me.DBMS = Enums.eDBMS.eMySQL
             ' Provider oder Treiber entfernt  - anfügen
             If ProviderName.Trim = "" Then
                 Select Case Me.DBMS
-                    Case Enums.eDBMS.MSSQL
+                    Case Enums.eDBMS.eSQLServer
                         ProviderName = "sqlncli"
-                    Case Enums.eDBMS.Oracle
+                    Case Enums.eDBMS.eOracle
                         ProviderName = "oracle"
-                    Case Enums.eDBMS.PostgreSQL
+                    Case Enums.eDBMS.ePostGreSQL
                         ProviderName = "NPGSQL"
-                    Case Enums.eDBMS.MYsql
+                    Case Enums.eDBMS.eMySQL
                         ProviderName="MySQL"
                 End Select
             End If
             ' PostgreSQL defaults its InstanceName to "public", as the dedicated parser does.
             If InstanceName.Trim = ""
                 Select case Me.DBMS
-                    Case Enums.eDBMS.PostgreSQL
+                    Case Enums.eDBMS.ePostGreSQL
                         InstanceName="public"
                 End Select
             End If
-            If Me.DBMS = BaseClasses.Enums.eDBMS.MSSQL
+            If Me.DBMS = BaseClasses.Enums.eDBMS.eSQLServer
                 If InstanceName.Trim = "" Then
                     SQLServiceName = "SQL Server"
                 Else
@@ -603,7 +603,7 @@ Namespace Components
                 If _End > 0 Then
                     _Len = _End - _Start - "port=".Length
                     Port = sContent.Substring(_Start + "port=".Length, _Len).Trim()
-                    If clsGlobalFunctions.IsNumber(Port) = False Then
+                    If Global.NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Port) = False Then
                         Port = ""
                     End If
                 End If
@@ -623,9 +623,9 @@ Namespace Components
             End If
 
             ' The DBMS is fixed to PostgreSQL here, whatever the text holds.
-            DBMS = Enums.eDBMS.PostgreSQL
+            DBMS = Enums.eDBMS.ePostGreSQL
             Select Case DBMS
-                Case Enums.eDBMS.PostgreSQL
+                Case Enums.eDBMS.ePostGreSQL
                     If InstanceName.Trim = "" Then
                         InstanceName = "public"
                     End If
@@ -753,7 +753,7 @@ Namespace Components
                 End If
             End If
 
-            DBMS = Enums.eDBMS.MYsql
+            DBMS = Enums.eDBMS.eMySQL
 
             Return True
         End Function

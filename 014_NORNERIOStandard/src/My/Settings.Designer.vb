@@ -43,7 +43,7 @@ Namespace My
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("https://service.example/AppActivate_V4.asmx")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://localhost:8089/AppActivate_V4.asmx")>  _
         Public ReadOnly Property AK_Standard_Components_AppActivate_AppActivate() As String
             Get
                 Return CType(Me("AK_Standard_Components_AppActivate_AppActivate"),String)
@@ -53,7 +53,7 @@ Namespace My
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("https://service.example/CreateSupport_V4.asmx")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://localhost:8089/CreateSupport_V4.asmx")>  _
         Public ReadOnly Property AK_Standard_Components_CreateSupport_Support() As String
             Get
                 Return CType(Me("AK_Standard_Components_CreateSupport_Support"),String)
@@ -63,7 +63,7 @@ Namespace My
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("https://service.example/CheckBuild.asmx")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://localhost:8089/CheckBuild.asmx")>  _
         Public ReadOnly Property AK_Standard_Components_CheckBuild_CheckBuild() As String
             Get
                 Return CType(Me("AK_Standard_Components_CheckBuild_CheckBuild"),String)

@@ -585,7 +585,7 @@ Public Class PDFDocument
   ''' <summary>
   ''' Gibt ein PDFCellStyle zurück
   ''' </summary>
-  Public Function GetPDFCellStyle(oFont_Regular As PdfFont, oFont_Color As Drawing.Color, oFont_Style As Drawing.FontStyle, oFont_Size As Integer, BorderWidth As Single, BorderColor As Drawing.Color?) As PdfGridCellStyle
+  Public Function GetPDFCellStyle(oFont_Regular As Graphics.PdfFont, oFont_Color As Drawing.Color, oFont_Style As Drawing.FontStyle, oFont_Size As Integer, BorderWidth As Single, BorderColor As Drawing.Color?) As PdfGridCellStyle
     If BorderColor Is Nothing Then BorderColor = Drawing.Color.Transparent
     If BorderColor Is Nothing Then BorderColor = Drawing.Color.Transparent
 
@@ -630,7 +630,7 @@ Public Class PDFDocument
   ''' <para>color- Schriftfarbe ( 255 = blau, 512 = grün, 768 = türkies, 1024 = rot, 1280 = violett, 1536 = gelb, 1792 = weiss , 1111 = schwarz. Wird ein Wert dazwischen übergeben ist es immer eine Mischfarbe!)</para>
   ''' <para>size- Schriftgröße zb. 12 </para>
   ''' <para>colspan- die Anzahl der Spalten ( Zellen)  die hier berücksichtigt werden. Diese Anweisung ist für jede Spalte die Startspalte.</para></remarks>
-  Public Sub AddDataTable(oTable As DataTable, oFontRegular As PdfFont, oColor As Drawing.Color, oColumnWidths As List(Of Integer), Optional AddBeforePosX As Integer = 0, Optional BorderWidth As Single = 0, Optional BorderColor As Drawing.Color? = Nothing)
+  Public Sub AddDataTable(oTable As DataTable, oFontRegular As Graphics.PdfFont, oColor As Drawing.Color, oColumnWidths As List(Of Integer), Optional AddBeforePosX As Integer = 0, Optional BorderWidth As Single = 0, Optional BorderColor As Drawing.Color? = Nothing)
     Dim dicCellStyle As New Dictionary(Of String, PdfGridCellStyle)
     Dim sValue As String = ""
     Dim oTags As Dictionary(Of String, String)
@@ -845,7 +845,7 @@ Public Class PDFDocument
   ''' Positions are in points relative to the client area. The flow moves AddAfterPosY points below
   ''' the link.
   ''' </summary>
-  Public Sub AddTextLink(Text As String, URL As String, oFont As PdfFont, Optional AddBeforePosX As Integer = 0, Optional AddBeforePosY As Integer = 0, Optional AddAfterPosY As Integer = 10)
+  Public Sub AddTextLink(Text As String, URL As String, oFont As Graphics.PdfFont, Optional AddBeforePosX As Integer = 0, Optional AddBeforePosY As Integer = 0, Optional AddAfterPosY As Integer = 10)
     'Add Page
     If Me._Doc Is Nothing Then
       Me.SetNewDocument()
@@ -934,7 +934,7 @@ Public Class PDFDocument
   ''' Places text absolutely in mm, 1000 points wide, without moving the flow position. &lt;br/&gt;
   ''' becomes a line break before HTML detection.
   ''' </summary>
-  Public Sub DrawText(Text As String, oFont As PdfFont, oColor As Drawing.Color, PosX_mm As Integer, PosY_mm As Integer, Optional oFormat As Graphics.PdfStringFormat = Nothing)
+  Public Sub DrawText(Text As String, oFont As Graphics.PdfFont, oColor As Drawing.Color, PosX_mm As Integer, PosY_mm As Integer, Optional oFormat As Graphics.PdfStringFormat = Nothing)
     Dim oBrush As Graphics.PdfBrush
     Dim layoutFormat As Graphics.PdfLayoutFormat
     Dim MetafileLayoutFormat As Graphics.PdfMetafileLayoutFormat = Nothing
@@ -1052,7 +1052,7 @@ Public Class PDFDocument
   ''' Fügt das aktuellen Pdf Dokument (X,Y) einen Text oder Html-Text hinzu. Der Text nutzt die ganze Breite.
   ''' </summary>
   ''' <param name="Text">Der Text</param>
-  Public Sub AddText(Text As String, oFont As PdfFont, oColor As Drawing.Color, Optional AddBeforePosX As Integer = 0, Optional AddBeforePosY As Integer = 0, Optional AddAfterPosY As Integer = 10)
+  Public Sub AddText(Text As String, oFont As Graphics.PdfFont, oColor As Drawing.Color, Optional AddBeforePosX As Integer = 0, Optional AddBeforePosY As Integer = 0, Optional AddAfterPosY As Integer = 10)
     Dim oResult As Graphics.PdfLayoutResult
     Dim oBrush As Graphics.PdfBrush
     Dim oText As Graphics.PdfTextElement

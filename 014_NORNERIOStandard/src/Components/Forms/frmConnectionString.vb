@@ -54,13 +54,13 @@ Public Class frmConnectionString
         ' Fügen Sie Initialisierungen nach dem InitializeComponent()-Aufruf hinzu.
         Dim Eingabe = cboDataBaseType
         Eingabe.Clear()
-        Eingabe.AddItem(CStr(BaseClasses.Enums.eDBMS.Sqlserver), "Microsoft SQL-Server Datenbank")
-        Eingabe.AddItem(CStr(BaseClasses.Enums.eDBMS.Oracle), "Oracle Datenbank")
-        Eingabe.AddItem(CStr(BaseClasses.Enums.eDBMS.NPGSQL), "PostgreSQL Datenbank")
+        Eingabe.AddItem(CStr(BaseClasses.Enums.eDBMS.eSQLServer), "Microsoft SQL-Server Datenbank")
+        Eingabe.AddItem(CStr(BaseClasses.Enums.eDBMS.eOracle), "Oracle Datenbank")
+        Eingabe.AddItem(CStr(BaseClasses.Enums.eDBMS.ePostGreSQL), "PostgreSQL Datenbank")
         ' Setting 0 first makes the next assignment differ from the current value, even when that
         ' type was already selected. 0 is not an eDBMS item in this list.
         Eingabe.Value = 0
-        Eingabe.Value = BaseClasses.Enums.eDBMS.Sqlserver
+        Eingabe.Value = BaseClasses.Enums.eDBMS.eSQLServer
 
     End Sub
 
@@ -86,7 +86,7 @@ Public Class frmConnectionString
             ' The database type was assigned above, and its change handler clears the fields and
             ' rebuilds the credentials list. So the parsed values must be written only after that
             ' assignment.
-            Case BaseClasses.Enums.eDBMS.Sqlserver
+            Case BaseClasses.Enums.eDBMS.eSQLServer
                 If UDL.IntegratedSecurity Then
                     cboCredentials.Value = eCredentialsMode.WindowsAuthentifizierung
                 Else
@@ -96,7 +96,7 @@ Public Class frmConnectionString
                 End If
                 txtDataSource.Value = UDL.DataSource              ' Server und Instanz
                 txtInitialCatalog.Value = UDL.InitialCatalog      ' Datenbankname
-            Case BaseClasses.Enums.eDBMS.Oracle
+            Case BaseClasses.Enums.eDBMS.eOracle
                 ' Der Oracle Connection String TNSNAMES setzt sich zusammen aus
                 ' [Datasource]/[Initial_Catalog]
                 If UDL.DataSource.Contains("/") Then
@@ -113,7 +113,7 @@ Public Class frmConnectionString
                 End If
                 txtUsername.Value = UDL.UserID
                 txtPassword.Value = UDL.Password
-            Case BaseClasses.Enums.eDBMS.NPGSQL
+            Case BaseClasses.Enums.eDBMS.ePostGreSQL
                 txtUsername.Value = UDL.UserID
                 txtPassword.Value = UDL.Password
                 txtDataSource.Value = UDL.DataSource
@@ -134,7 +134,7 @@ Public Class frmConnectionString
 
         Select Case DBMS
 
-            Case BaseClasses.Enums.eDBMS.Sqlserver
+            Case BaseClasses.Enums.eDBMS.eSQLServer
                 txtDataSource.Label = "Server- und Instanzname"
                 txtInitialCatalog.Label = "Datenbankname"
                 txtUsername.Label = "Benutzername"
@@ -160,7 +160,7 @@ Public Class frmConnectionString
                 End With
 
 
-            Case BaseClasses.Enums.eDBMS.Oracle
+            Case BaseClasses.Enums.eDBMS.eOracle
                 txtDataSource.Label = "Servername"
                 txtInitialCatalog.Label = "SID"
                 txtUsername.Label = "Benutzername"
@@ -186,7 +186,7 @@ Public Class frmConnectionString
                     .Value = eCredentialsMode.SQLServerAuthentifizierung
                 End With
 
-            Case BaseClasses.Enums.eDBMS.NPGSQL
+            Case BaseClasses.Enums.eDBMS.ePostGreSQL
                 txtDataSource.Label = "Servername"
                 txtInitialCatalog.Label = "Datenbank"
                 txtUsername.Label = "Benutzername"
@@ -244,7 +244,7 @@ Public Class frmConnectionString
 
         Select Case DBMS
 
-            Case BaseClasses.Enums.eDBMS.Sqlserver
+            Case BaseClasses.Enums.eDBMS.eSQLServer
 
                 Select Case CredentialsMode
                     Case eCredentialsMode.SQLServerAuthentifizierung
@@ -274,13 +274,13 @@ Public Class frmConnectionString
 
         Select Case DBMS
 
-            Case BaseClasses.Enums.eDBMS.Oracle
+            Case BaseClasses.Enums.eDBMS.eOracle
 
                 If txtUsername.Value.Trim = "" Then Return ""
                 If txtPassword.Value.Trim = "" Then Return ""
 
                 With UDL
-                    .DBMS = BaseClasses.Enums.eDBMS.Oracle
+                    .DBMS = BaseClasses.Enums.eDBMS.eOracle
                     .ProviderName = "OraOLEDB.Oracle.1"
                     .DataSource = txtDataSource.Value.Trim & "/" & txtInitialCatalog.Value.Trim
                     .UserID = txtUsername.Value.Trim
@@ -290,13 +290,13 @@ Public Class frmConnectionString
                 End With
                 Result = UDL.ConnectionString(False)
 
-            Case BaseClasses.Enums.eDBMS.NPGSQL
+            Case BaseClasses.Enums.eDBMS.ePostGreSQL
 
                 If txtUsername.Value.Trim = "" Then Return ""
                 If txtPassword.Value.Trim = "" Then Return ""
 
                 With UDL
-                    .DBMS = BaseClasses.Enums.eDBMS.NPGSQL
+                    .DBMS = BaseClasses.Enums.eDBMS.ePostGreSQL
                     .ProviderName = "NPGSQL"
                     .DataSource = txtDataSource.Value.Trim
                     .InitialCatalog = txtInitialCatalog.Value.Trim
@@ -305,9 +305,9 @@ Public Class frmConnectionString
                 End With
                 Result = UDL.ConnectionString(False)
 
-            Case BaseClasses.Enums.eDBMS.Sqlserver
+            Case BaseClasses.Enums.eDBMS.eSQLServer
                 With UDL
-                    .DBMS = BaseClasses.Enums.eDBMS.Sqlserver
+                    .DBMS = BaseClasses.Enums.eDBMS.eSQLServer
                     .ProviderName = "SQLOLEDB.1"
                     .DataSource = txtDataSource.Value.Trim          ' Server und Instanz
                     .InitialCatalog = txtInitialCatalog.Value.Trim  ' Datenbankname

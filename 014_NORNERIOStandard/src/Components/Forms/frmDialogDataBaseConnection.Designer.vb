@@ -103,7 +103,7 @@ Partial Class frmDialogDataBaseConnection
         Me.dlgDataBaseConnection.TabIndex = 0
         Me.dlgDataBaseConnection.UserID = ""
         DataBaseConnectionProperties1.AttachDBFilename = ""
-        DataBaseConnectionProperties1.DBMS = eDBMS.SQLServer
+        DataBaseConnectionProperties1.DBMS = eDBMS.eSQLServer
         DataBaseConnectionProperties1.InitialCatalog = ""
         DataBaseConnectionProperties1.IntegratedSecurity = True
         DataBaseConnectionProperties1.Password = ""
@@ -129,7 +129,7 @@ Partial Class frmDialogDataBaseConnection
         Me.DataBaseConnectionDialog1.TabIndex = 0
         Me.DataBaseConnectionDialog1.UserID = ""
         DataBaseConnectionProperties2.AttachDBFilename = ""
-        DataBaseConnectionProperties2.DBMS = eDBMS.SQLServer
+        DataBaseConnectionProperties2.DBMS = eDBMS.eSQLServer
         DataBaseConnectionProperties2.InitialCatalog = ""
         DataBaseConnectionProperties2.IntegratedSecurity = True
         DataBaseConnectionProperties2.Password = ""

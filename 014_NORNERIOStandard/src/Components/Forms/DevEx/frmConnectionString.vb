@@ -78,11 +78,11 @@ Public Class frmConnectionString
 
         With cboDataBaseType
             .Clear()
-            .AddItem(CInt(Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSSQLServer).ToString, "Microsoft SQL-Server Datenbank")
-            .AddItem(CInt(Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle).ToString, "Oracle Datenbank")
-            .AddItem(CInt(Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.PostgreSQL).ToString, "PostgreSQL Datenbank")
+            .AddItem(CInt(Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer).ToString, "Microsoft SQL-Server Datenbank")
+            .AddItem(CInt(Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle).ToString, "Oracle Datenbank")
+            .AddItem(CInt(Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL).ToString, "PostgreSQL Datenbank")
 
-            .Value = CInt(Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSSQLServer).ToString
+            .Value = CInt(Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer).ToString
         End With
 
         With cboCredentials
@@ -119,7 +119,7 @@ Public Class frmConnectionString
 
             Select Case .DBMS
 
-                Case Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSSQLServer
+                Case Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                     ' With Windows authentication the user name and password are left as they are.
                     If .IntegratedSecurity = True Then
                         cboCredentials.Value = CInt(eCredentialsMode.WindowsAuthentifizierung).ToString
@@ -132,7 +132,7 @@ Public Class frmConnectionString
                     txtDatasource.Value = .DataSource
                     txtInitialCatalog.Value = .InitialCatalog
 
-                Case Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle
+                Case Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
                     ' Oracle keeps host and SID in one data source, for example "dbhost/ORCL"
                     ' splits into host "dbhost" and SID "ORCL". Only the first two parts are used.
                     ' Without "/" the SID stays empty, and GetConnectionString then returns "".
@@ -147,7 +147,7 @@ Public Class frmConnectionString
                     txtUsername.Text = .UserID
                     txtPassword.Value = .Password
 
-                Case Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.PostgreSQL
+                Case Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                     txtUsername.Text = .UserID
                     txtPassword.Value = .Password
 
@@ -179,7 +179,7 @@ Public Class frmConnectionString
 
             ' User name and password are not touched here; for SQL Server their enabled state
             ' follows cboCredentials_ValueChanged.
-            Case Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSSQLServer
+            Case Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                 LayoutControlItemHost.Text = "Server- und Instanzname"
                 LayoutControlItemDB.Text = "Datenbankname"
                 LayoutControlItemUserName.Text = "Benutzername"
@@ -189,7 +189,7 @@ Public Class frmConnectionString
                 txtInitialCatalog.Value = ""
                 LayoutControlItemAuthTyp.Enabled = True
 
-            Case Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle
+            Case Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
                 LayoutControlItemHost.Text = "Servername"
                 LayoutControlItemDB.Text = "SID"
                 LayoutControlItemUserName.Text = "Benutzername"
@@ -204,7 +204,7 @@ Public Class frmConnectionString
                 LayoutControlItemAuthTyp.Enabled = False
 
 
-            Case Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.PostgreSQL
+            Case Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                 LayoutControlItemHost.Text = "Servername"
                 LayoutControlItemDB.Text = "Datenbank"
                 LayoutControlItemUserName.Text = "Benutzername"
@@ -226,7 +226,7 @@ Public Class frmConnectionString
         ' the credential fields and disabled this combo.
         Select Case Me.DBMS
 
-            Case Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSSQLServer
+            Case Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
 
                 Select Case Me.CredentialsMode
 
@@ -263,7 +263,7 @@ Public Class frmConnectionString
 
         Select Case Me.DBMS
 
-            Case Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle
+            Case Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
                 If txtUsername.Text.Trim = "" Then
                     Return ""
                 End If
@@ -272,7 +272,7 @@ Public Class frmConnectionString
                 End If
 
                 With oUDLData
-                    .DBMS = Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle
+                    .DBMS = Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
                     .ProviderName = "OraOLEDB.Oracle.1"
                     ' Joined as host/SID, the same form SetConnectionString splits again.
                     .DataSource = txtDatasource.Value.Trim & "/" & txtInitialCatalog.Value.Trim
@@ -282,7 +282,7 @@ Public Class frmConnectionString
                 End With
                 s = oUDLData(False, False)
 
-            Case Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.PostgreSQL
+            Case Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                 If txtUsername.Text.Trim = "" Then
                     Return ""
                 End If
@@ -291,7 +291,7 @@ Public Class frmConnectionString
                 End If
 
                 With oUDLData
-                    .DBMS = Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.PostgreSQL
+                    .DBMS = Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                     .ProviderName = "NPGSQL"
                     .DataSource = txtDatasource.Value.Trim
                     .InitialCatalog = txtInitialCatalog.Value.Trim
@@ -300,9 +300,9 @@ Public Class frmConnectionString
                 End With
                 s = oUDLData(False, False)
 
-            Case Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSSQLServer
+            Case Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                 With oUDLData
-                    .DBMS = Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSSQLServer
+                    .DBMS = Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                     .ProviderName = "SQLOLEDB.1"
                     .DataSource = txtDatasource.Value.Trim
                     .InitialCatalog = txtInitialCatalog.Value.Trim

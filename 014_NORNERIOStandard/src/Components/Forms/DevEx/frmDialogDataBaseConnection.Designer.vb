@@ -83,7 +83,7 @@ Partial Class frmDialogDataBaseConnection
         Me.dlgDataBaseConnection.TabIndex = 0
         Me.dlgDataBaseConnection.UserID = ""
         DataBaseConnectionProperties1.AttachDBFilename = ""
-        DataBaseConnectionProperties1.DBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.OracleManaged
+        DataBaseConnectionProperties1.DBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
         DataBaseConnectionProperties1.InitialCatalog = ""
         DataBaseConnectionProperties1.IntegratedSecurity = True
         DataBaseConnectionProperties1.Password = ""

@@ -1,0 +1,77 @@
+Namespace DevEx
+
+    ''' <summary>
+    ''' Filterfeld für die DevEx-Formulare: dasselbe Steuerelement wie NORNERIO.Standard.Controls.FilterTextBox.
+    ''' </summary>
+    Public Class FilterTextBox
+        Inherits NORNERIO.Standard.Controls.FilterTextBox
+    End Class
+
+    ''' <summary>
+    ''' Einzeiliges Textfeld (Eingabe vom Typ Textbox).
+    ''' </summary>
+    Public Class EingabeText
+        Inherits Eingabe
+    End Class
+
+    ''' <summary>
+    ''' Auswahlfeld mit Liste (Eingabe vom Typ DropDown).
+    ''' </summary>
+    Public Class EingabeComboListBox
+        Inherits Eingabe
+
+        Public Sub New()
+            MyBase.New()
+            Type = eType.DropDown
+        End Sub
+    End Class
+
+    ''' <summary>
+    ''' Mehrzeiliges Textfeld (Eingabe vom Typ Textbox, mehrzeilig).
+    ''' </summary>
+    Public Class EingabeTextMemo
+        Inherits Eingabe
+
+        Public Sub New()
+            MyBase.New()
+            IsMultiLine = True
+        End Sub
+    End Class
+
+    ''' <summary>
+    ''' Textfeld mit Schaltfläche; der Klick kommt als ButtonClick.
+    ''' </summary>
+    Public Class EingabeTextButton
+        Inherits Eingabe
+
+        Public Sub New()
+            MyBase.New()
+            IsButtonVisible = True
+        End Sub
+    End Class
+
+    ''' <summary>
+    ''' Datei- oder Verzeichnisfeld (Eingabe vom Typ FileOpen; FileSave/FolderSelect über Type).
+    ''' </summary>
+    Public Class EingabeFileDialog
+        Inherits Eingabe
+
+        Public Sub New()
+            MyBase.New()
+            Type = eType.FileOpen
+        End Sub
+    End Class
+
+    ''' <summary>
+    ''' Kennwortfeld (Eingabe vom Typ Password).
+    ''' </summary>
+    Public Class EingabePassword
+        Inherits Eingabe
+
+        Public Sub New()
+            MyBase.New()
+            Type = eType.Password
+        End Sub
+    End Class
+
+End Namespace
