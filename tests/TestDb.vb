@@ -1,3 +1,6 @@
+' The database tests share one PostgreSQL server and create functions in it: run them one after another.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>The PostgreSQL connection the database tests use (.ci/run starts the server).</summary>
 Public Module TestDb
     Public ReadOnly Property ConnectionString As String

@@ -186,15 +186,15 @@ Public Class clsEditableItems
                                         If _App.User.Herkunft_Contains_Empty = True Then
                                             'Zusätzlich leere Herkunft anzeigen um neue Beobachtungen schreibgeschützt anzeigen zu können
                                             Select Case _App.Database.DBMS
-                                                Case eDBMS.SqlServer
+                                                Case eDBMS.eSQLServer
                                                     ' IN never matches NULL, so a missing origin is
                                                     ' folded into a fixed GUID that is also put in the
                                                     ' list. That way records without an origin pass the
                                                     ' filter.
                                                     _WhereClauseHerkunft = " AND ISNULL(GUID_Herkunft,'{00000000-0000-0000-0000-000000000000}') IN ('{00000000-0000-0000-0000-000000000000}'," & _App.User.Herkunft_GUID_Herkunft_IN_SQL & ")"
-                                                Case eDBMS.Oracle9_0
+                                                Case eDBMS.eOracle
                                                     _WhereClauseHerkunft = " AND NVL(GUID_Herkunft,'{00000000-0000-0000-0000-000000000000}') IN ('{00000000-0000-0000-0000-000000000000}'," & _App.User.Herkunft_GUID_Herkunft_IN_SQL & ")"
-                                                Case eDBMS.PostgreSQL
+                                                Case eDBMS.ePostGreSQL
                                                     _WhereClauseHerkunft = " AND COALESCE(GUID_Herkunft,'{00000000-0000-0000-0000-000000000000}') IN ('{00000000-0000-0000-0000-000000000000}'," & _App.User.Herkunft_GUID_Herkunft_IN_SQL & ")"
                                                 Case Else
                                                     ' Other database systems get the same result through
@@ -221,11 +221,11 @@ Public Class clsEditableItems
                                         If _App.User.Herkunft_HasItems = True Then
                                             If _App.User.Herkunft_Contains_Empty = True Then
                                                 Select Case _App.Database.DBMS
-                                                    Case eDBMS.SqlServer
+                                                    Case eDBMS.eSQLServer
                                                         _WhereClauseHerkunft = " AND (GUID_User=" & FormatGUID(_App.User.GUID_User, _App.Database.OLEDBConnection, ",", True) & " OR ISNULL(GUID_Herkunft,'{00000000-0000-0000-0000-000000000000}') IN ('{00000000-0000-0000-0000-000000000000}'," & _App.User.Herkunft_GUID_Herkunft_IN_SQL & "))"
-                                                    Case eDBMS.Oracle9_0
+                                                    Case eDBMS.eOracle
                                                         _WhereClauseHerkunft = " AND (GUID_User=" & FormatGUID(_App.User.GUID_User, _App.Database.OLEDBConnection, ",", True) & " OR NVL(GUID_Herkunft,'{00000000-0000-0000-0000-000000000000}') IN ('{00000000-0000-0000-0000-000000000000}'," & _App.User.Herkunft_GUID_Herkunft_IN_SQL & "))"
-                                                    Case eDBMS.PostgreSQL
+                                                    Case eDBMS.ePostGreSQL
                                                         _WhereClauseHerkunft = " AND (GUID_User=" & FormatGUID(_App.User.GUID_User, _App.Database.OLEDBConnection, ",", True) & " OR COALESCE(GUID_Herkunft,'{00000000-0000-0000-0000-000000000000}') IN ('{00000000-0000-0000-0000-000000000000}'," & _App.User.Herkunft_GUID_Herkunft_IN_SQL & "))"
                                                     Case Else
                                                         _WhereClauseHerkunft = " AND (GUID_User=" & FormatGUID(_App.User.GUID_User, _App.Database.OLEDBConnection, ",", True) & " OR GUID_Herkunft IN (" & _App.User.Herkunft_GUID_Herkunft_IN_SQL & ") OR GUID_Herkunft IS NULL)"
@@ -240,11 +240,11 @@ Public Class clsEditableItems
                                                 If _App.User.Herkunft_Contains_Empty = True Then
                                                     'Zusätzlich leere Herkunft anzeigen um neue Beobachtungen schreibgeschützt anzeigen zu können
                                                     Select Case _App.Database.DBMS
-                                                        Case eDBMS.SqlServer
+                                                        Case eDBMS.eSQLServer
                                                             _WhereClauseHerkunft = " AND GUID_User=" & FormatGUID(_App.User.GUID_User, _App.Database.OLEDBConnection, ",", True) & " AND ISNULL(GUID_Herkunft,'{00000000-0000-0000-0000-000000000000}') IN ('{00000000-0000-0000-0000-000000000000}'," & _App.User.Herkunft_GUID_Herkunft_IN_SQL & ")"
-                                                        Case eDBMS.Oracle9_0
+                                                        Case eDBMS.eOracle
                                                             _WhereClauseHerkunft = " AND GUID_User=" & FormatGUID(_App.User.GUID_User, _App.Database.OLEDBConnection, ",", True) & " AND NVL(GUID_Herkunft,'{00000000-0000-0000-0000-000000000000}') IN ('{00000000-0000-0000-0000-000000000000}'," & _App.User.Herkunft_GUID_Herkunft_IN_SQL & ")"
-                                                        Case eDBMS.PostgreSQL
+                                                        Case eDBMS.ePostGreSQL
                                                             _WhereClauseHerkunft = " AND GUID_User=" & FormatGUID(_App.User.GUID_User, _App.Database.OLEDBConnection, ",", True) & " AND COALESCE(GUID_Herkunft,'{00000000-0000-0000-0000-000000000000}') IN ('{00000000-0000-0000-0000-000000000000}'," & _App.User.Herkunft_GUID_Herkunft_IN_SQL & ")"
                                                         Case Else
                                                             _WhereClauseHerkunft = " AND GUID_User=" & FormatGUID(_App.User.GUID_User, _App.Database.OLEDBConnection, ",", True) & " AND (GUID_Herkunft IN (" & _App.User.Herkunft_GUID_Herkunft_IN_SQL & ") OR GUID_Herkunft IS NULL)"
@@ -435,7 +435,7 @@ Public Class clsFilesList
 
         Builder.Append("SELECT ")
 
-        If _App.Database.DBMS = eDBMS.SqlServer Then
+        If _App.Database.DBMS = eDBMS.eSQLServer Then
             Builder.Append("TOP 1000 ")
         End If
 
@@ -459,7 +459,7 @@ Public Class clsFilesList
         Builder.Append("LEFT OUTER JOIN tblUserRefList tabMotiv ON tblFiles.ID_Motiv=tabMotiv.ID_URef ")
         Builder.Append("LEFT OUTER JOIN tblUserRefList tabFreigabe ON tblFiles.ID_Freigabe=tabFreigabe.ID_URef ")
 
-        If _App.Database.DBMS = eDBMS.Oracle9_0 Then
+        If _App.Database.DBMS = eDBMS.eOracle Then
             If _WhereClause.Trim() <> "" Then
                 ' The user clause stays in parentheses so that an OR inside it cannot get around
                 ' the ROWNUM limit. ROWNUM < 1001 keeps at most 1000 rows, like TOP 1000 and LIMIT
@@ -474,7 +474,7 @@ Public Class clsFilesList
             End If
         End If
 
-        If _App.Database.DBMS = eDBMS.PostgreSQL Then
+        If _App.Database.DBMS = eDBMS.ePostGreSQL Then
             Builder.Append(" LIMIT 1000")
         End If
 
@@ -493,7 +493,7 @@ Public Class clsFilesList
     End Sub
 
     Public Sub Reset()
-        clsGlobalFunctions.DisposeDataset(_Dataset)
+        Standard.Components.clsGlobalFunctions.DisposeDataset(_Dataset)
     End Sub
 
 End Class

@@ -323,7 +323,7 @@ Public Class GMapViewer
     Public Sub InitControl()
         If Me._App Is Nothing Then Exit Sub
         If Me.RegistryName.Trim = "" Then Exit Sub
-        If Me._App.Database.DBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.Unknown Then Exit Sub
+        If Me._App.Database.DBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt Then Exit Sub
         With Me.GMapViewerInt
             .AppTitle = Me._App.Version.AppTitle
             .AppType = Me._App.Version.AppType

@@ -320,8 +320,8 @@ Public Class clsLockItem
             ' The owner is the application's current user, and all four dates are set to the same
             ' moment.
             SQL.Append(FormatGUID(_GUID_Item, _App.Database.OLEDBConnection, ",", True) & "," & FormatGUID(_App.User.GUID_User, _App.Database.OLEDBConnection, ",", True) & "," & CInt(_ID_Entity) & ",")
-            SQL.Append(MyNow & "," & FormatValue(_ID_Locktype, False, True, "0", Enums.eDBMS.Access, False, False, False) & "," & FormatValue(_ID_Locktype_Tmp, False, True, "0", Enums.eDBMS.Access, False, False, False) & ",")
-            SQL.Append(FormatValue(_Beschreibung.Replace("'", "''"), True, True, "", Enums.eDBMS.Access, False, False, False) & "," & FormatBoolean(_Flag_Deleted, _App.Database.OLEDBConnection) & ",")
+            SQL.Append(MyNow & "," & FormatValue(_ID_Locktype, False, True, "0", Enums.eDBMS.eAccess, False, False, False) & "," & FormatValue(_ID_Locktype_Tmp, False, True, "0", Enums.eDBMS.eAccess, False, False, False) & ",")
+            SQL.Append(FormatValue(_Beschreibung.Replace("'", "''"), True, True, "", Enums.eDBMS.eAccess, False, False, False) & "," & FormatBoolean(_Flag_Deleted, _App.Database.OLEDBConnection) & ",")
             SQL.Append(FormatBoolean(_Flag_Service, _App.Database.OLEDBConnection) & "," & MyNow & "," & MyNow & "," & MyNow)
             SQL.Append(")")
             _App.NetObjects.Query.InitQuery(SQL.ToString)
@@ -329,8 +329,8 @@ Public Class clsLockItem
             ' The update leaves GUID_User, Date_Locked and Date_Create as first stored and only
             ' stamps Date_Changed.
             SQL.Append("UPDATE tblLockStatus SET ")
-            SQL.Append("ID_Entity=" & CInt(_ID_Entity) & ",ID_Locktype=" & FormatValue(_ID_Locktype, False, True, "0", Enums.eDBMS.Access, False, False, False) & ",ID_Locktype_Tmp=" & FormatValue(_ID_Locktype_Tmp, False, True, "0", Enums.eDBMS.Access, False, False, False) & ",")
-            SQL.Append("Beschreibung=" & FormatValue(_Beschreibung.Replace("'", "''"), True, True, "", Enums.eDBMS.Access, False, False, False) & ", Flag_Deleted=" & FormatBoolean(_Flag_Deleted, _App.Database.OLEDBConnection) & ",")
+            SQL.Append("ID_Entity=" & CInt(_ID_Entity) & ",ID_Locktype=" & FormatValue(_ID_Locktype, False, True, "0", Enums.eDBMS.eAccess, False, False, False) & ",ID_Locktype_Tmp=" & FormatValue(_ID_Locktype_Tmp, False, True, "0", Enums.eDBMS.eAccess, False, False, False) & ",")
+            SQL.Append("Beschreibung=" & FormatValue(_Beschreibung.Replace("'", "''"), True, True, "", Enums.eDBMS.eAccess, False, False, False) & ", Flag_Deleted=" & FormatBoolean(_Flag_Deleted, _App.Database.OLEDBConnection) & ",")
             SQL.Append("Flag_Service=" & FormatBoolean(_Flag_Service, _App.Database.OLEDBConnection) & ",Date_Changed=" & MyNow)
             SQL.Append(" WHERE GUID_Item=" & FormatGUID(_GUID_Item, _App.Database.OLEDBConnection, ",", True))
             _App.NetObjects.Query.InitQuery(SQL.ToString)

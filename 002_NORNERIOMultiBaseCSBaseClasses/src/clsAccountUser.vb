@@ -32,7 +32,7 @@ Public Class clsAccountUser
     End Property
 
     Private Function ValidateCertificate(ByVal sender As Object, ByVal certificate As System.Security.Cryptography.X509Certificates.X509Certificate, ByVal chain As System.Security.Cryptography.X509Certificates.X509Chain, ByVal sslPolicyErrors As System.Net.Security.SslPolicyErrors) As Boolean
-        Return clsGlobalFunctions.ValidateCertificate(sender, certificate, chain, sslPolicyErrors)
+        Return Standard.Components.clsGlobalFunctions.ValidateCertificate(sender, certificate, chain, sslPolicyErrors)
     End Function
 
     Public Sub New()
@@ -60,7 +60,7 @@ Public Class clsAccountUser
         ' Connectivity is checked until one check succeeds, and never again after that. A failed
         ' check leaves checking on, so the next search retries.
         If _IsCheckWebConnection Then
-            If Not clsGlobalFunctions.CheckWebConnection(Proxy, "https://www.google.de") Then
+            If Not Standard.Components.clsGlobalFunctions.CheckWebConnection(Proxy, "https://www.google.de") Then
                 _HasWebConnection = False
             Else
                 _IsCheckWebConnection = False

@@ -210,7 +210,7 @@ Public Class clsAddInDataList
                 Case Else
             End Select
 
-            Return _App.User.HasRights(clsEnums.eUserRights.DatenPflegen, "", "", "")
+            Return _App.User.HasRights(clsEnums.eUserRights.eAddNew, "", "", "")
         End Get
     End Property
 
@@ -728,7 +728,7 @@ Public Class clsAddInDataList
                     Select Case NZ(row.Item("ID_DT"), 0)
                         Case 11
                             Select Case _App.Database.DBMS
-                                Case Enums.eDBMS.PostgreSQL
+                                Case Enums.eDBMS.ePostGreSQL
                                     ' PostgreSQL does not compare text with integer
                                     ' implicitly, so ID_URef is cast to VARCHAR to match Wert.
                                     _SQLFieldNames.Add("UserField_" & NZ(row.Item("ID_UF"), 0), "(SELECT ItemValue FROM tblDetails LEFT OUTER JOIN tblUserRefList ON tblDetails.Wert=CAST(tblUserRefList.ID_URef AS VARCHAR) WHERE tblDaten.GUID_Daten=tblDetails.GUID_Daten AND tblDetails.ID_UF=" & NZ(row.Item("ID_UF"), 0) & ")")
@@ -1018,7 +1018,7 @@ Public Class clsAddInDataList
         ' Only MySQL results are converted here. Other systems keep Flag_Aggregiert as
         ' returned. Of the field sets, only Biber selects this column.
         Select Case DBMS(_App.Database.OLEDBConnection)
-            Case Enums.eDBMS.MySQL
+            Case Enums.eDBMS.eMySQL
                 If _Dataset IsNot Nothing Then
                     For a As Integer = 0 To colAggFields.Count - 1
                         If _Dataset.Tables(0).Columns.Contains(colAggFields(a)) = True Then
@@ -1054,7 +1054,7 @@ Public Class clsAddInDataList
             Case clsEnums.eAddInType.Unbekannt
                 If _App.Database.OLEDBConnection IsNot Nothing Then
                     Select Case _App.NetObjects.Access.DBMS(_App.Database.OLEDBConnection)
-                        Case Enums.eDBMS.MicrosoftAccess
+                        Case Enums.eDBMS.eAccess
                             ' Access needs every join after the first in its own parentheses.
                             ' So one "(" goes here for each join later prefixed with
                             ' sCloseBrackets: fourteen, for the fourteen joins after
@@ -1083,7 +1083,7 @@ Public Class clsAddInDataList
             Case clsEnums.eAddInType.Biber
                 If _App.Database.OLEDBConnection IsNot Nothing Then
                     Select Case _App.NetObjects.Access.DBMS(_App.Database.OLEDBConnection)
-                        Case Enums.eDBMS.MicrosoftAccess
+                        Case Enums.eDBMS.eAccess
                             ' Sixteen brackets for the sixteen joins that follow
                             ' tblDatenZusatz. Keep the count equal to the number of joins
                             ' prefixed with sCloseBrackets.
@@ -1114,7 +1114,7 @@ Public Class clsAddInDataList
             Case clsEnums.eAddInType.Fischotter
                 If _App.Database.OLEDBConnection IsNot Nothing Then
                     Select Case _App.NetObjects.Access.DBMS(_App.Database.OLEDBConnection)
-                        Case Enums.eDBMS.MicrosoftAccess
+                        Case Enums.eDBMS.eAccess
                             ' Twelve brackets, one for each of the twelve joins after
                             ' tblDatenZusatz.
                             sOpenBrackets = "(((((((((((("
@@ -1138,7 +1138,7 @@ Public Class clsAddInDataList
             Case clsEnums.eAddInType.Fische
                 If _App.Database.OLEDBConnection IsNot Nothing Then
                     Select Case _App.NetObjects.Access.DBMS(_App.Database.OLEDBConnection)
-                        Case Enums.eDBMS.MicrosoftAccess
+                        Case Enums.eDBMS.eAccess
                             ' Six brackets for the six joins after tblArten.
                             sOpenBrackets = "((((((" '6
                             sCloseBrackets = ")"
@@ -1155,7 +1155,7 @@ Public Class clsAddInDataList
             Case clsEnums.eAddInType.Fischkataster
                 If _App.Database.OLEDBConnection IsNot Nothing Then
                     Select Case _App.NetObjects.Access.DBMS(_App.Database.OLEDBConnection)
-                        Case Enums.eDBMS.MicrosoftAccess
+                        Case Enums.eDBMS.eAccess
                             ' Nine fixed joins follow tblArten. The loop adds one more bracket
                             ' for each count join in _SQLJoins, so with e.g. five count joins
                             ' the FROM clause opens fourteen brackets and closes fourteen.
@@ -1189,7 +1189,7 @@ Public Class clsAddInDataList
             Case clsEnums.eAddInType.Fledermaus
                 If _App.Database.OLEDBConnection IsNot Nothing Then
                     Select Case _App.NetObjects.Access.DBMS(_App.Database.OLEDBConnection)
-                        Case Enums.eDBMS.MicrosoftAccess
+                        Case Enums.eDBMS.eAccess
                             ' Seventeen brackets for the seventeen joins after tblDatenZusatz.
                             sOpenBrackets = "(((((((((((((((((" '17
                             sCloseBrackets = ")"
@@ -1217,7 +1217,7 @@ Public Class clsAddInDataList
             Case clsEnums.eAddInType.Grossvoegel_Brutplatz
                 If _App.Database.OLEDBConnection IsNot Nothing Then
                     Select Case _App.NetObjects.Access.DBMS(_App.Database.OLEDBConnection)
-                        Case Enums.eDBMS.MicrosoftAccess
+                        Case Enums.eDBMS.eAccess
                             ' Thirteen brackets for the thirteen joins after tblDatenZusatz.
                             sOpenBrackets = "(((((((((((((" '13
                             sCloseBrackets = ")"
@@ -1241,7 +1241,7 @@ Public Class clsAddInDataList
             Case clsEnums.eAddInType.Haselmaus
                 If _App.Database.OLEDBConnection IsNot Nothing Then
                     Select Case _App.NetObjects.Access.DBMS(_App.Database.OLEDBConnection)
-                        Case Enums.eDBMS.MicrosoftAccess
+                        Case Enums.eDBMS.eAccess
                             ' Thirteen brackets for the thirteen joins after tblDatenZusatz.
                             sOpenBrackets = "(((((((((((((" '13
                             sCloseBrackets = ")"
@@ -1265,7 +1265,7 @@ Public Class clsAddInDataList
             Case clsEnums.eAddInType.Gewoelle
                 If _App.Database.OLEDBConnection IsNot Nothing Then
                     Select Case _App.NetObjects.Access.DBMS(_App.Database.OLEDBConnection)
-                        Case Enums.eDBMS.MicrosoftAccess
+                        Case Enums.eDBMS.eAccess
                             ' Nine brackets for the nine joins after tblDatenZusatz.
                             sOpenBrackets = "(((((((((" '9
                             sCloseBrackets = ")"
@@ -1286,7 +1286,7 @@ Public Class clsAddInDataList
 
         If _App.Database.OLEDBConnection IsNot Nothing Then
             Select Case _App.NetObjects.Access.DBMS(_App.Database.OLEDBConnection)
-                Case Enums.eDBMS.MicrosoftAccess
+                Case Enums.eDBMS.eAccess
                     ' This runs after every join, including the _SQLJoins strings, has been
                     ' appended, so the dynamic count joins are rewritten as well.
                     sbSQL.Replace("LEFT OUTER JOIN", "LEFT JOIN")
@@ -1307,7 +1307,7 @@ Public Class clsAddInDataList
         Select Case _App.Database.DBMS
             ' Access and SQL Server Compact quote column aliases in square brackets. All other
             ' systems get single quotes.
-            Case Enums.eDBMS.MicrosoftAccess, Enums.eDBMS.SQLCE
+            Case Enums.eDBMS.eAccess, Enums.eDBMS.eSQLServerCompact
                 strT = "["
                 strTa = "]"
             Case Else

@@ -332,9 +332,9 @@ Partial Public Class clsApplication
     Public ReadOnly Property CanEditFileDataBase As Boolean
         Get
             Select Case _Application_Database.DBMS
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSSQLServerCE
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServerCompact
                     Return False
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSAccess
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess
                     Return False
                 Case Else
                     Return True
@@ -354,7 +354,7 @@ Partial Public Class clsApplication
                 Case Else
                     If Me.Database.OLEDBConnection Is Nothing Then Return False
                     Select Case Me.Database.DBMS
-                        Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSAccess, NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSSQLServerCE
+                        Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServerCompact
                             Return False
                         Case Else
                             If Me.Database.Version.IsMultiBaseCSHomeDataBase Then Return False

@@ -184,7 +184,7 @@ Partial Public Class clsApplication
         Get
 
             Select Case System.Bundesland
-                Case Is = eBundeslaender.Baden_Württemberg
+                Case Is = eBundeslaender.Baden_Wuerttemberg
                     Return NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons32.Flagge_Bundesland_Baden_Württemberg_32)
                 Case Is = eBundeslaender.Bayern
                     Return NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons32.Flagge_Bundesland_Baden_Bayern_32)
@@ -481,11 +481,11 @@ Partial Public Class clsApplication
         ' A null Flag_Deleted counts as not deleted, written in the null function of each
         ' DBMS. For any other DBMS, rows with a null flag are not returned.
         Select Case Database.DBMS
-            Case Is = eDBMS.Oracle
+            Case Is = eDBMS.eOracle
                 sSQL.Append("NVL(Flag_Deleted,0) = 0")
-            Case Is = eDBMS.PostgreSQL
+            Case Is = eDBMS.ePostGreSQL
                 sSQL.Append("COALESCE(Flag_Deleted,0) = 0")
-            Case Is = eDBMS.SQLServer, eDBMS.Access
+            Case Is = eDBMS.eSQLServer, eDBMS.eAccess
                 sSQL.Append("ISNULL(Flag_Deleted,0) = 0")
             Case Else
                 sSQL.Append("Flag_Deleted=0")
@@ -568,11 +568,11 @@ Partial Public Class clsApplication
         sSQL.Append("GeographicItem LIKE " & FormatValue(Caption, True, True, "", Nothing, False, False, False) & " AND ")
         sSQL.Append("ID_GeographicItemGroup IN (" & ID_GeographicItemGroup & ") AND ")
         Select Case Database.DBMS
-            Case Is = eDBMS.Oracle
+            Case Is = eDBMS.eOracle
                 sSQL.Append("NVL(Flag_Deleted,0) = 0")
-            Case Is = eDBMS.PostgreSQL
+            Case Is = eDBMS.ePostGreSQL
                 sSQL.Append("COALESCE(Flag_Deleted,0) = 0")
-            Case Is = eDBMS.SQLServer, eDBMS.Access
+            Case Is = eDBMS.eSQLServer, eDBMS.eAccess
                 sSQL.Append("ISNULL(Flag_Deleted,0) = 0")
             Case Else
                 sSQL.Append("Flag_Deleted=0")
@@ -636,21 +636,21 @@ Partial Public Class clsApplication
         ' categories are off or their lists are empty, the filter stays empty and
         ' GetGeographicItems applies no group filter at all.
         If Optionen.ViewSettings.IsShowGeographicItemsAdministrativ = True Then
-            sLocalitieIDsAdmin = NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.UserRefList, eGeographicItemGroup.GeographicItemGroup_Administrativ, eSprache.German)
+            sLocalitieIDsAdmin = NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.UserRefList, eGeographicItemGroupInSQL.Administrativ, eSprache.German)
             If sLocalitieIDsAdmin.Trim <> "" Then
                 If sSQL.Length > 0 Then sSQL.Append(",")
                 sSQL.Append(sLocalitieIDsAdmin.Trim)
             End If
         End If
         If Optionen.ViewSettings.IsShowGeographicItemsNaturraum = True Then
-            sLocalitieIDsNaturraume = NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.UserRefList, eGeographicItemGroup.GeographicItemGroup_Naturraum, eSprache.German)
+            sLocalitieIDsNaturraume = NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.UserRefList, eGeographicItemGroupInSQL.Naturraum, eSprache.German)
             If sLocalitieIDsNaturraume.Trim <> "" Then
                 If sSQL.Length > 0 Then sSQL.Append(",")
                 sSQL.Append(sLocalitieIDsNaturraume.Trim)
             End If
         End If
         If Optionen.ViewSettings.IsShowGeographicItemsOther = True Then
-            sLocalitieIDsSonstige = NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.UserRefList, eGeographicItemGroup.GeographicItemGroup_Sonstige, eSprache.German)
+            sLocalitieIDsSonstige = NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.UserRefList, eGeographicItemGroupInSQL.Andere, eSprache.German)
             If sLocalitieIDsSonstige.Trim <> "" Then
                 If sSQL.Length > 0 Then sSQL.Append(",")
                 sSQL.Append(sLocalitieIDsSonstige.Trim)
@@ -703,7 +703,7 @@ Partial Public Class clsApplication
                     ID_Sort = 5
                 Case Is = CInt(eGeographicItemGroup.GeographicItemGroup_Weg)
                     ID_Sort = 6
-                Case Is = CInt(eGeographicItemGroup.GeographicItemGroup_Naturraum_Einheit)
+                Case Is = CInt(eGeographicItemGroup.Naturraumeinheiten)
                     ID_Sort = 7
                 Case Is = CInt(eGeographicItemGroup.GeographicItemGroup_Schutzgebiete)
                     ID_Sort = 8
@@ -721,11 +721,11 @@ Partial Public Class clsApplication
             Dim tmp As String = "," & GeographicItem.ID_GeographicItemGroup.ToString & ","
 
             If ("," & sLocalitieIDsAdmin & ",").Contains(tmp) = True Then
-                NewRow.Item("ID_Group") = CInt(eGeographicItemGroup.GeographicItemGroup_Administrativ)
+                NewRow.Item("ID_Group") = CInt(eGeographicItemGroupInSQL.Administrativ)
             ElseIf ("," & sLocalitieIDsNaturraume & ",").Contains(tmp) = True Then
-                NewRow.Item("ID_Group") = CInt(eGeographicItemGroup.GeographicItemGroup_Naturraum)
+                NewRow.Item("ID_Group") = CInt(eGeographicItemGroupInSQL.Naturraum)
             Else
-                NewRow.Item("ID_Group") = CInt(eGeographicItemGroup.GeographicItemGroup_Sonstige)
+                NewRow.Item("ID_Group") = CInt(eGeographicItemGroupInSQL.Andere)
             End If
 
             _DataTable_GeographicItems.Rows.Add(NewRow)

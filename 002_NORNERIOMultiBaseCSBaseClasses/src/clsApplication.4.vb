@@ -606,7 +606,7 @@ Partial Public Class clsApplication
 
         ' ServicePointManager holds one callback for the whole AppDomain. It governs every HTTPS
         ' connection in the process, and each new instance replaces it.
-        System.Net.ServicePointManager.ServerCertificateValidationCallback = AddressOf ValidateCertificate
+        Global.System.Net.ServicePointManager.ServerCertificateValidationCallback = AddressOf ValidateCertificate
 
 
     End Sub

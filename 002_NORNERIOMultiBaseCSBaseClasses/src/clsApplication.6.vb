@@ -367,11 +367,11 @@ Partial Public Class clsApplication
             ' A DBMS other than these three leaves ds as Nothing, and the function then
             ' returns False.
             Select Case Database.DBMS
-                Case eDBMS.MySQL
+                Case eDBMS.eMySQL
                     ds = Database.GetDataset("SELECT ID_Err AS ID_Err, Application AS Application, DBMS AS DBMS, AppVersion AS AppVersion, ErrNumber AS ErrNumber, ErrDescription AS ErrDescription, ErrSource AS ErrSource, DBUser AS DBUser, OSUser AS OSUser, Computername AS Computername, IPAdress AS IPAdress, Procedur AS Procedur, DebugInfo AS DebugInfo, DateError AS DateError, CauseList AS CauseList, StackList AS StackList FROM tblErrorLog ORDER BY ID_Err DESC LIMIT 100")
-                Case eDBMS.Oracle_Objekt
+                Case eDBMS.eOracle
                     ds = Database.GetDataset("SELECT ID_Err AS ID_Err, Application AS Application, DBMS AS DBMS, AppVersion AS AppVersion, ErrNumber AS ErrNumber, ErrDescription AS ErrDescription, ErrSource AS ErrSource, DBUser AS DBUser, OSUser AS OSUser, Computername AS Computername, IPAdress AS IPAdress, Procedur AS Procedur, DebugInfo AS DebugInfo, DateError AS DateError, CauseList AS CauseList, StackList AS StackList FROM tblErrorLog WHERE ROWNUM < 101 ORDER BY ID_Err DESC")
-                Case eDBMS.SQLServer
+                Case eDBMS.eSQLServer
                     ds = Database.GetDataset("SELECT TOP 100 ID_Err AS ID_Err, Application AS Application, DBMS AS DBMS, AppVersion AS AppVersion, ErrNumber AS ErrNumber, ErrDescription AS ErrDescription, ErrSource AS ErrSource, DBUser AS DBUser, OSUser AS OSUser, Computername AS Computername, IPAdress AS IPAdress, Procedur AS Procedur, DebugInfo AS DebugInfo, DateError AS DateError, CauseList AS CauseList, StackList AS StackList FROM tblErrorLog ORDER BY ID_Err DESC")
             End Select
         Catch ex As Exception
@@ -403,7 +403,7 @@ Partial Public Class clsApplication
                 ' for the next call.
                 If ClearTableOnSuccess = True Then
                     Select Case Database.DBMS
-                        Case eDBMS.SQLServer, eDBMS.Oracle_Objekt, eDBMS.MySQL
+                        Case eDBMS.eSQLServer, eDBMS.eOracle, eDBMS.eMySQL
                             'Nach dem Senden die Fehlerprotokolle löschen
                             Database.Execute("DELETE FROM tblErrorLog WHERE ID_Err IN (" & ErrorLogIDs.ToString & ")")
                     End Select
@@ -542,7 +542,7 @@ Partial Public Class clsApplication
         End If
 
         Select Case NetObjects.Access.DBMS(cnns)
-            Case eDBMS.Oracle_Objekt
+            Case eDBMS.eOracle
                 ' On Oracle the three long text fields are cut to 3998 characters before the
                 ' insert.
                 If oErrorLog.DebugInfo.Length > 3998 Then oErrorLog.DebugInfo = oErrorLog.DebugInfo.Substring(0, 3998)

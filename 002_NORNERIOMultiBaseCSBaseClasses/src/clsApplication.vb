@@ -101,13 +101,5 @@ Partial Public Class clsApplication
 
 #End Region
 
-#Region "Public Properties"
-  ''' <summary>
-  ''' Auto-implemented and read-only, so it can only be set in a constructor or through its hidden
-  ''' _System field. It is a separate member from _Application_System.
-  ''' </summary>
-  ReadOnly Property System As clsApplication_System
-
-#End Region
 
 End Class

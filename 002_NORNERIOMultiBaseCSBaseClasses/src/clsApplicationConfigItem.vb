@@ -12,7 +12,7 @@ Public Class clsApplicationConfigItem
     Public Property ID_ConfigGroup As clsEnums.eApplicationConfigGroup = 0
     Public Property ID_ConfigValue As Integer = 0
     Public Property IsDeprecated As Boolean = False
-    Public Property ID_DataType As eApplicationConfigItemDataType = eApplicationConfigItemDataType.eString
+    Public Property ID_DataType As eDataType = eDataType.eText
     Private _ConfigValue As String = ""
     Private _Description As String = ""
     Public Property Description As String
@@ -20,11 +20,11 @@ Public Class clsApplicationConfigItem
             ' An empty description falls back to a hint for the data type.
             If _Description.Trim = "" Then
                 Select Case ID_DataType
-                    Case eApplicationConfigItemDataType.eString
+                    Case eDataType.eText
                         Return "Text"
-                    Case eApplicationConfigItemDataType.eBoolean
+                    Case eDataType.eBoolean
                         Return "Ja/Nein (0 oder 1)"
-                    Case eApplicationConfigItemDataType.eInteger
+                    Case eDataType.eInteger
                         Return "Zahl (Integer)"
                 End Select
             End If
@@ -40,14 +40,14 @@ Public Class clsApplicationConfigItem
             ' stored. For booleans, "1", "true", "ja" and "wahr" in any case give "1", and
             ' anything else, including empty, gives "0".
             Select Case ID_DataType
-                Case eApplicationConfigItemDataType.eBoolean
+                Case eDataType.eBoolean
                     Select Case _ConfigValue.Trim.ToLower
                         Case "1", "true", "ja", "wahr"
                             Return "1"
                         Case Else
                             Return "0"
                     End Select
-                Case eApplicationConfigItemDataType.eInteger
+                Case eDataType.eInteger
                     ' Numbers are rewritten in canonical form, e.g. " 007 " gives "7". If IsNumber
                     ' accepts a fraction, CInt rounds it to even, e.g. 2.5 gives 2. A value
                     ' outside the Integer range makes CInt throw. Non-numbers read as "".
@@ -59,14 +59,14 @@ Public Class clsApplicationConfigItem
         End Get
         Set(value As String)
             Select Case ID_DataType
-                Case eApplicationConfigItemDataType.eBoolean
+                Case eDataType.eBoolean
                     Select Case value.Trim.ToLower
                         Case "1", "true", "ja", "wahr"
                             _ConfigValue = "1"
                         Case Else
                             _ConfigValue = "0"
                     End Select
-                Case eApplicationConfigItemDataType.eInteger
+                Case eDataType.eInteger
                     ' Non-numeric input is ignored and the previous value is kept.
                     If IsNumber(value.Trim) Then
                         _ConfigValue = CInt(value.Trim).ToString

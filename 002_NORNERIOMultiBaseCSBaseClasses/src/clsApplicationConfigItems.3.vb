@@ -7,14 +7,6 @@ Imports System.Xml
 
 Partial Public Class clsApplicationConfigItems
 
-#Region " Properties "
-
-    Public Property ApplicationConfigItems As List(Of clsApplicationConfigItem)
-
-    Private Property Application As clsApplication
-
-#End Region
-
 #Region " DataTable "
 
     Public Function GetDataTable(ID_ConfigGroup As clsEnums.eApplicationConfigGroup) As DataTable
@@ -302,12 +294,12 @@ Partial Public Class clsApplicationConfigItems
             ID_ConfigType = 0
             ' A missing or non-numeric field leaves its value at 0 or "", as set above.
             If Not iter.Current.SelectSingleNode("ID_ConfigType") Is Nothing Then
-                If IsNumber(iter.Current.SelectSingleNode("ID_ConfigType").InnerXml.Trim) = True Then
+                If clsGlobalFunctions.IsNumber(iter.Current.SelectSingleNode("ID_ConfigType").InnerXml.Trim) = True Then
                     ID_ConfigType = CInt(iter.Current.SelectSingleNode("ID_ConfigType").InnerXml.Trim)
                 End If
             End If
             If Not iter.Current.SelectSingleNode("ID_Parameter") Is Nothing Then
-                If IsNumber(iter.Current.SelectSingleNode("ID_Parameter").InnerXml.Trim) = True Then
+                If clsGlobalFunctions.IsNumber(iter.Current.SelectSingleNode("ID_Parameter").InnerXml.Trim) = True Then
                     ID_Parameter = CInt(iter.Current.SelectSingleNode("ID_Parameter").InnerXml.Trim)
                 End If
             End If

@@ -11,10 +11,6 @@ Partial Public Class clsApplicationConfigItems
 #Region "Variables"
 #End Region
 
-#Region "Properties"
-    Public Property ApplicationConfigItems As List(Of clsApplicationConfigItem)
-    Private Property Application As clsApplication
-#End Region
 
 #Region "Write Config To Referenz"
     ''' <summary>

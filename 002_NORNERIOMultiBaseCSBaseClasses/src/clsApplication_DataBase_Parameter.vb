@@ -89,7 +89,7 @@ Public Class clsApplication_DataBase_Parameter
         ' every other DBMS reports True even when the stored flag is "0" or missing.
         If Functions.GetParameter(_OleDBConnection, _OleDBTransaction, clsEnums.eParameter.HasIndexes).Trim.ToLower = "1" Then Return True
         Select Case DBMS
-          Case eDBMS.PostgresPlusPostgis : Return False
+          Case eDBMS.ePostGreSQL : Return False
         End Select
         Return True
       End Get

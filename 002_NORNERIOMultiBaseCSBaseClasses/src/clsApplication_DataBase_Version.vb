@@ -128,8 +128,8 @@ Public Class clsApplication_DataBase_Version
       ' Schlüssel: Name der Tabelle
       ' Wert: Existenz der Tabelle
       Select Case DBMS
-        Case Enums.eDBMS.Oracle, Enums.eDBMS.SQLServer, _
-             Enums.eDBMS.Postgres, Enums.eDBMS.MySQL, Enums.eDBMS.SQLServerLocal
+        Case Enums.eDBMS.eOracle, Enums.eDBMS.eSQLServer, _
+             Enums.eDBMS.ePostGreSQL, Enums.eDBMS.eMySQL, Enums.eDBMS.eSQLServer
           If DataBase_Tables.Contains(TableName.ToUpper) Then Return True
           Return False
       End Select
@@ -142,8 +142,8 @@ Public Class clsApplication_DataBase_Version
       If oTable.TableName.Trim = "" Then Return True
 
       Select Case DBMS
-        Case Enums.eDBMS.Oracle, Enums.eDBMS.SQLServer, _
-             Enums.eDBMS.Postgres, Enums.eDBMS.MySQL, Enums.eDBMS.SQLServerLocal
+        Case Enums.eDBMS.eOracle, Enums.eDBMS.eSQLServer, _
+             Enums.eDBMS.ePostGreSQL, Enums.eDBMS.eMySQL, Enums.eDBMS.eSQLServer
           If DataBase_Tables.Contains(oTable.TableName.ToUpper) Then Return True
           Return False
       End Select
@@ -157,8 +157,8 @@ Public Class clsApplication_DataBase_Version
       If FieldName.Trim = "" Then Return True
       ' Optimierung
       Select Case DBMS
-        Case Enums.eDBMS.Oracle, Enums.eDBMS.SQLServer, _
-             Enums.eDBMS.Postgres, Enums.eDBMS.MySQL, Enums.eDBMS.SQLServerLocal
+        Case Enums.eDBMS.eOracle, Enums.eDBMS.eSQLServer, _
+             Enums.eDBMS.ePostGreSQL, Enums.eDBMS.eMySQL, Enums.eDBMS.eSQLServer
           If DataBase_Fields.Contains(TableName.ToUpper & "." & FieldName.ToUpper) Then Return True
           Return False
       End Select
@@ -173,8 +173,8 @@ Public Class clsApplication_DataBase_Version
       If oTable.TableName.Trim = "" Then Return True
       ' Optimierung
       Select Case DBMS
-        Case Enums.eDBMS.Oracle, Enums.eDBMS.SQLServer, _
-             Enums.eDBMS.Postgres, Enums.eDBMS.MySQL, Enums.eDBMS.SQLServerLocal
+        Case Enums.eDBMS.eOracle, Enums.eDBMS.eSQLServer, _
+             Enums.eDBMS.ePostGreSQL, Enums.eDBMS.eMySQL, Enums.eDBMS.eSQLServer
           If DataBase_Fields.Contains(oTable.TableName.ToUpper & "." & oField.FieldName.ToUpper) Then Return True
           Return False
       End Select
@@ -189,8 +189,8 @@ Public Class clsApplication_DataBase_Version
 
       ' Optimierung
       Select Case DBMS
-        Case Enums.eDBMS.Oracle, Enums.eDBMS.SQLServer, _
-             Enums.eDBMS.Postgres, Enums.eDBMS.MySQL, Enums.eDBMS.SQLServerLocal
+        Case Enums.eDBMS.eOracle, Enums.eDBMS.eSQLServer, _
+             Enums.eDBMS.ePostGreSQL, Enums.eDBMS.eMySQL, Enums.eDBMS.eSQLServer
           If DataBase_Indexes.Contains(TableName.ToUpper & "." & FieldName.ToUpper) Then Return True
           Return False
       End Select
@@ -211,8 +211,8 @@ Public Class clsApplication_DataBase_Version
       If IndexName.Trim = "" Then Return True
 
       Select Case DBMS
-        Case Enums.eDBMS.Oracle, Enums.eDBMS.SQLServer, _
-             Enums.eDBMS.Postgres, Enums.eDBMS.MySQL, Enums.eDBMS.SQLServerLocal
+        Case Enums.eDBMS.eOracle, Enums.eDBMS.eSQLServer, _
+             Enums.eDBMS.ePostGreSQL, Enums.eDBMS.eMySQL, Enums.eDBMS.eSQLServer
           If DataBase_IndexNames.Contains(TableName.ToUpper & "." & IndexName.ToUpper) Then Return True
           Return False
       End Select
@@ -231,7 +231,7 @@ Public Class clsApplication_DataBase_Version
 
       ' Optimierung
       Select Case DBMS
-        Case Enums.eDBMS.SQLServer, Enums.eDBMS.Oracle, Enums.eDBMS.Postgres, Enums.eDBMS.SQLServerLocal
+        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL, Enums.eDBMS.eSQLServer
           If DataBase_Indexes.Contains(oTable.TableName.ToUpper & "." & oField.FieldName.ToUpper) Then Return True
           Return False
       End Select
@@ -252,31 +252,31 @@ Public Class clsApplication_DataBase_Version
 
       Dim ds As DataSet
       Select Case DBMS
-        Case Enums.eDBMS.Oracle
+        Case Enums.eDBMS.eOracle
           ds = Access.GetDataSet(_OleDBConnection, "SELECT TABLE_NAME AS TABLE_NAME FROM USER_TABLES", 0, False, Nothing, True, 0)
           For Each dr As DataRow In ds.Tables(0).Rows
-            _DataBase_Tables.Add(clsGlobalFunctions.NZ(dr("TABLE_NAME"), "").ToString.ToUpper)
+            _DataBase_Tables.Add(Standard.Components.clsGlobalFunctions.NZ(dr("TABLE_NAME"), "").ToString.ToUpper)
           Next
 
-        Case Enums.eDBMS.SQLServer
+        Case Enums.eDBMS.eSQLServer
           ds = Access.GetDataSet(_OleDBConnection, "SELECT Name AS Name FROM SYS.TABLES",
                                  0, False, Nothing, True, 0)
 
           For Each dr As DataRow In ds.Tables(0).Rows
-            _DataBase_Tables.Add(clsGlobalFunctions.NZ(dr("Name"), "").ToString.ToUpper)
+            _DataBase_Tables.Add(Standard.Components.clsGlobalFunctions.NZ(dr("Name"), "").ToString.ToUpper)
           Next
 
-        Case Enums.eDBMS.SQLServerLocal
+        Case Enums.eDBMS.eSQLServer
           ds = Access.GetDataSet(_OleDBConnection, "SELECT TABLE_NAME AS TABLE_NAME FROM INFORMATION_SCHEMA.TABLES",
                                  0, False, Nothing, True, 0)
 
           For Each dr As DataRow In ds.Tables(0).Rows
-            _DataBase_Tables.Add(clsGlobalFunctions.NZ(dr("TABLE_NAME"), "").ToString.ToUpper)
+            _DataBase_Tables.Add(Standard.Components.clsGlobalFunctions.NZ(dr("TABLE_NAME"), "").ToString.ToUpper)
           Next
 
-        Case Enums.eDBMS.MySQL
+        Case Enums.eDBMS.eMySQL
 
-        Case Enums.eDBMS.Postgres
+        Case Enums.eDBMS.ePostGreSQL
           ' Limited to the current database and schema, so tables of other schemas are not
           ' counted.
           ds = Access.GetDataSet(_OleDBConnection, "SELECT TABLE_NAME AS TABLE_NAME FROM INFORMATION_SCHEMA.TABLES " &
@@ -284,7 +284,7 @@ Public Class clsApplication_DataBase_Version
                                  0, False, Nothing, True, 0)
 
           For Each dr As DataRow In ds.Tables(0).Rows
-            _DataBase_Tables.Add(clsGlobalFunctions.NZ(dr("TABLE_NAME"), "").ToString.ToUpper)
+            _DataBase_Tables.Add(Standard.Components.clsGlobalFunctions.NZ(dr("TABLE_NAME"), "").ToString.ToUpper)
           Next
 
       End Select
@@ -300,44 +300,44 @@ Public Class clsApplication_DataBase_Version
 
       Dim ds As DataSet
       Select Case DBMS
-        Case Enums.eDBMS.Oracle
+        Case Enums.eDBMS.eOracle
           ds = Access.GetDataSet(_OleDBConnection, "SELECT TABLE_NAME AS TABLE_NAME,COLUMN_NAME AS COLUMN_NAME" &
                                                    " FROM USER_TAB_COLUMNS",
                                  0, False, Nothing, True, 0)
 
           For Each dr As DataRow In ds.Tables(0).Rows
-            _DataBase_Fields.Add(clsGlobalFunctions.NZ(dr("TABLE_NAME"), "").ToString.ToUpper & "." &
-                                 clsGlobalFunctions.NZ(dr("COLUMN_NAME"), "").ToString.ToUpper)
+            _DataBase_Fields.Add(Standard.Components.clsGlobalFunctions.NZ(dr("TABLE_NAME"), "").ToString.ToUpper & "." &
+                                 Standard.Components.clsGlobalFunctions.NZ(dr("COLUMN_NAME"), "").ToString.ToUpper)
           Next
 
-        Case Enums.eDBMS.SQLServer
+        Case Enums.eDBMS.eSQLServer
           ds = Access.GetDataSet(_OleDBConnection, "SELECT SYS.ALL_COLUMNS.Name AS COLUMN_NAME, SYS.TABLES.Name AS TABLE_NAME" &
                                                    " FROM SYS.ALL_COLUMNS" &
                                                    " INNER JOIN SYS.TABLES ON SYS.ALL_COLUMNS.OBJECT_ID = SYS.TABLES.OBJECT_ID",
                                  0, False, Nothing, True, 0)
 
           For Each dr As DataRow In ds.Tables(0).Rows
-            _DataBase_Fields.Add(clsGlobalFunctions.NZ(dr("TABLE_NAME"), "").ToString.ToUpper & "." &
-                                 clsGlobalFunctions.NZ(dr("COLUMN_NAME"), "").ToString.ToUpper)
+            _DataBase_Fields.Add(Standard.Components.clsGlobalFunctions.NZ(dr("TABLE_NAME"), "").ToString.ToUpper & "." &
+                                 Standard.Components.clsGlobalFunctions.NZ(dr("COLUMN_NAME"), "").ToString.ToUpper)
           Next
 
-        Case Enums.eDBMS.SQLServerLocal
+        Case Enums.eDBMS.eSQLServer
           ds = Access.GetDataSet(_OleDBConnection, "SELECT COLUMN_NAME AS COLUMN_NAME, TABLE_NAME AS TABLE_NAME FROM INFORMATION_SCHEMA.COLUMNS ",
                                  0, False, Nothing, True, 0)
 
           For Each dr As DataRow In ds.Tables(0).Rows
-            _DataBase_Fields.Add(clsGlobalFunctions.NZ(dr("TABLE_NAME"), "").ToString.ToUpper & "." &
-                                 clsGlobalFunctions.NZ(dr("COLUMN_NAME"), "").ToString.ToUpper)
+            _DataBase_Fields.Add(Standard.Components.clsGlobalFunctions.NZ(dr("TABLE_NAME"), "").ToString.ToUpper & "." &
+                                 Standard.Components.clsGlobalFunctions.NZ(dr("COLUMN_NAME"), "").ToString.ToUpper)
           Next
 
-        Case Enums.eDBMS.Postgres
+        Case Enums.eDBMS.ePostGreSQL
           ds = Access.GetDataSet(_OleDBConnection, "SELECT COLUMN_NAME AS COLUMN_NAME, TABLE_NAME AS TABLE_NAME FROM INFORMATION_SCHEMA.COLUMNS " &
                                                    "WHERE TABLE_CATALOG=current_database() AND TABLE_SCHEMA=current_schema()",
                                  0, False, Nothing, True, 0)
 
           For Each dr As DataRow In ds.Tables(0).Rows
-            _DataBase_Fields.Add(clsGlobalFunctions.NZ(dr("TABLE_NAME"), "").ToString.ToUpper & "." &
-                                 clsGlobalFunctions.NZ(dr("COLUMN_NAME"), "").ToString.ToUpper)
+            _DataBase_Fields.Add(Standard.Components.clsGlobalFunctions.NZ(dr("TABLE_NAME"), "").ToString.ToUpper & "." &
+                                 Standard.Components.clsGlobalFunctions.NZ(dr("COLUMN_NAME"), "").ToString.ToUpper)
           Next
 
       End Select
@@ -355,7 +355,7 @@ Public Class clsApplication_DataBase_Version
       Dim ds As DataSet
 
       Select Case DBMS
-        Case Enums.eDBMS.Oracle
+        Case Enums.eDBMS.eOracle
           ds = Access.GetDataSet(_OleDBConnection,
                                  "SELECT USER_INDEXES.TABLE_NAME AS TABLE_NAME, " &
                                  "USER_INDEXES.INDEX_NAME AS INDEX_NAME" &
@@ -363,35 +363,35 @@ Public Class clsApplication_DataBase_Version
                                  False, Me.OleDBTransaction, True, 0)
 
           For Each dr As DataRow In ds.Tables(0).Rows
-            _DataBase_IndexNames.Add(clsGlobalFunctions.NZ(dr("TABLE_NAME"), "").ToString.ToUpper & "." &
-                                     clsGlobalFunctions.NZ(dr("INDEX_NAME"), "").ToString.ToUpper)
+            _DataBase_IndexNames.Add(Standard.Components.clsGlobalFunctions.NZ(dr("TABLE_NAME"), "").ToString.ToUpper & "." &
+                                     Standard.Components.clsGlobalFunctions.NZ(dr("INDEX_NAME"), "").ToString.ToUpper)
           Next
 
-        Case Enums.eDBMS.SQLServer
+        Case Enums.eDBMS.eSQLServer
           sqlQuery = "SELECT t.name AS TABLE_NAME, i.name AS INDEX_NAME " &
                      "FROM SYS.INDEXES AS i WITH (NOLOCK) INNER JOIN SYS.TABLES AS t WITH (NOLOCK) ON i.[object_id] = t.[object_id]      "
 
           ds = Access.GetDataSet(_OleDBConnection, sqlQuery, Me.CommandTimeout, False, Me.OleDBTransaction, False, 0)
 
           For Each dr As DataRow In ds.Tables(0).Rows
-            _DataBase_IndexNames.Add(clsGlobalFunctions.NZ(dr("TABLE_NAME"), "").ToString.ToUpper & "." &
-                                     clsGlobalFunctions.NZ(dr("INDEX_NAME"), "").ToString.ToUpper)
+            _DataBase_IndexNames.Add(Standard.Components.clsGlobalFunctions.NZ(dr("TABLE_NAME"), "").ToString.ToUpper & "." &
+                                     Standard.Components.clsGlobalFunctions.NZ(dr("INDEX_NAME"), "").ToString.ToUpper)
           Next
 
-        Case Enums.eDBMS.SQLServerLocal
+        Case Enums.eDBMS.eSQLServer
           sqlQuery = "SELECT TABLE_NAME AS TABLE_NAME, INDEX_NAME AS INDEX_NAME " &
                      "FROM INFORMATION_SCHEMA.Indexes "
           ds = Access.GetDataSet(_OleDBConnection, sqlQuery, Me.CommandTimeout,
                                  False, Me.OleDBTransaction, True, 0)
 
           For Each dr As DataRow In ds.Tables(0).Rows
-            _DataBase_IndexNames.Add(clsGlobalFunctions.NZ(dr("TABLE_NAME"), "").ToString.ToUpper & "." &
-                                     clsGlobalFunctions.NZ(dr("INDEX_NAME"), "").ToString.ToUpper)
+            _DataBase_IndexNames.Add(Standard.Components.clsGlobalFunctions.NZ(dr("TABLE_NAME"), "").ToString.ToUpper & "." &
+                                     Standard.Components.clsGlobalFunctions.NZ(dr("INDEX_NAME"), "").ToString.ToUpper)
           Next
 
-        Case Enums.eDBMS.MySQL
+        Case Enums.eDBMS.eMySQL
 
-        Case Enums.eDBMS.Postgres
+        Case Enums.eDBMS.ePostGreSQL
           sqlQuery = "SELECT RELNAME AS TABLE_NAME, INDEXRELNAME AS INDEX_NAME " &
                      "FROM pg_stat_all_indexes"
 
@@ -399,8 +399,8 @@ Public Class clsApplication_DataBase_Version
                                  False, Me.OleDBTransaction, True, 0)
 
           For Each dr As DataRow In ds.Tables(0).Rows
-            _DataBase_IndexNames.Add(clsGlobalFunctions.NZ(dr("TABLE_NAME"), "").ToString.ToUpper & "." &
-                                     clsGlobalFunctions.NZ(dr("INDEX_NAME"), "").ToString.ToUpper)
+            _DataBase_IndexNames.Add(Standard.Components.clsGlobalFunctions.NZ(dr("TABLE_NAME"), "").ToString.ToUpper & "." &
+                                     Standard.Components.clsGlobalFunctions.NZ(dr("INDEX_NAME"), "").ToString.ToUpper)
           Next
 
       End Select
@@ -423,7 +423,7 @@ Public Class clsApplication_DataBase_Version
       If _DataBase_Indexes.Count > 0 Then Return _DataBase_Indexes
 
       Select Case DBMS
-        Case Enums.eDBMS.Oracle
+        Case Enums.eDBMS.eOracle
           ' ORACLE
           sqlQuery = "SELECT USER_INDEXES.TABLE_NAME AS TABLE_NAME, USER_INDEXES.INDEX_NAME AS INDEX_NAME" &
                      " FROM USER_INDEXES" &
@@ -433,12 +433,12 @@ Public Class clsApplication_DataBase_Version
           ds = Access.GetDataSet(_OleDBConnection, sqlQuery, Me.CommandTimeout, False, Me.OleDBTransaction, False, 0)
           For Each dr As DataRow In ds.Tables(0).Rows
             ' First pass: mark each multi-column index once, as "TABLE.INDEX".
-            If TableFields.Contains(clsGlobalFunctions.NZ(dr("TABLE_NAME"), "").ToString.ToUpper & "." &
-                                    clsGlobalFunctions.NZ(dr("INDEX_NAME"), "").ToString.ToUpper) = True Then
+            If TableFields.Contains(Standard.Components.clsGlobalFunctions.NZ(dr("TABLE_NAME"), "").ToString.ToUpper & "." &
+                                    Standard.Components.clsGlobalFunctions.NZ(dr("INDEX_NAME"), "").ToString.ToUpper) = True Then
               Continue For
             End If
-            TableFields.Add(clsGlobalFunctions.NZ(dr("TABLE_NAME"), "").ToString.ToUpper & "." &
-                           clsGlobalFunctions.NZ(dr("INDEX_NAME"), "").ToString.ToUpper)
+            TableFields.Add(Standard.Components.clsGlobalFunctions.NZ(dr("TABLE_NAME"), "").ToString.ToUpper & "." &
+                           Standard.Components.clsGlobalFunctions.NZ(dr("INDEX_NAME"), "").ToString.ToUpper)
 
           Next
 
@@ -451,16 +451,16 @@ Public Class clsApplication_DataBase_Version
           For Each dr As DataRow In ds.Tables(0).Rows
 
             'nur 1. Index-Feld berücksichtigen
-            If TableFields.Contains(clsGlobalFunctions.NZ(dr("TABLE_NAME"), "").ToString.ToUpper & "." &
-                                    clsGlobalFunctions.NZ(dr("INDEX_NAME"), "").ToString.ToUpper) = True Then
+            If TableFields.Contains(Standard.Components.clsGlobalFunctions.NZ(dr("TABLE_NAME"), "").ToString.ToUpper & "." &
+                                    Standard.Components.clsGlobalFunctions.NZ(dr("INDEX_NAME"), "").ToString.ToUpper) = True Then
               Continue For
             End If
 
-            _DataBase_Indexes.Add(clsGlobalFunctions.NZ(dr("TABLE_NAME"), "").ToString.ToUpper & "." &
-                                  clsGlobalFunctions.NZ(dr("COLUMN_NAME"), "").ToString.ToUpper)
+            _DataBase_Indexes.Add(Standard.Components.clsGlobalFunctions.NZ(dr("TABLE_NAME"), "").ToString.ToUpper & "." &
+                                  Standard.Components.clsGlobalFunctions.NZ(dr("COLUMN_NAME"), "").ToString.ToUpper)
           Next
 
-        Case Enums.eDBMS.SQLServer
+        Case Enums.eDBMS.eSQLServer
           ' SQL Server
           sqlQuery = "SELECT t.name AS TABLE_NAME, i.index_id AS INDEX_ID " &
                      "FROM SYS.INDEXES AS i WITH (NOLOCK) INNER JOIN SYS.TABLES AS t WITH (NOLOCK) ON i.[object_id] = t.[object_id] " &
@@ -471,12 +471,12 @@ Public Class clsApplication_DataBase_Version
           ds = Access.GetDataSet(_OleDBConnection, sqlQuery, Me.CommandTimeout, False, Me.OleDBTransaction, False, 0)
           For Each dr As DataRow In ds.Tables(0).Rows
             ' index_id is unique only within a table, so it is paired with the table name.
-            If TableFields.Contains(clsGlobalFunctions.NZ(dr("TABLE_NAME"), "").ToString.ToUpper & "." &
-                                    clsGlobalFunctions.NZ(dr("INDEX_ID"), "").ToString.ToUpper) = True Then
+            If TableFields.Contains(Standard.Components.clsGlobalFunctions.NZ(dr("TABLE_NAME"), "").ToString.ToUpper & "." &
+                                    Standard.Components.clsGlobalFunctions.NZ(dr("INDEX_ID"), "").ToString.ToUpper) = True Then
               Continue For
             End If
-            TableFields.Add(clsGlobalFunctions.NZ(dr("TABLE_NAME"), "").ToString.ToUpper & "." &
-                           clsGlobalFunctions.NZ(dr("INDEX_ID"), "").ToString.ToUpper)
+            TableFields.Add(Standard.Components.clsGlobalFunctions.NZ(dr("TABLE_NAME"), "").ToString.ToUpper & "." &
+                           Standard.Components.clsGlobalFunctions.NZ(dr("INDEX_ID"), "").ToString.ToUpper)
 
           Next
 
@@ -490,29 +490,29 @@ Public Class clsApplication_DataBase_Version
           For Each dr As DataRow In ds.Tables(0).Rows
 
             'nur 1. Index-Feld berücksichtigen
-            If TableFields.Contains(clsGlobalFunctions.NZ(dr("TABLE_NAME"), "").ToString.ToUpper & "." &
-                                    clsGlobalFunctions.NZ(dr("INDEX_ID"), "").ToString.ToUpper) = True Then
+            If TableFields.Contains(Standard.Components.clsGlobalFunctions.NZ(dr("TABLE_NAME"), "").ToString.ToUpper & "." &
+                                    Standard.Components.clsGlobalFunctions.NZ(dr("INDEX_ID"), "").ToString.ToUpper) = True Then
               Continue For
             End If
 
-            _DataBase_Indexes.Add(clsGlobalFunctions.NZ(dr("TABLE_NAME"), "").ToString.ToUpper & "." &
-                                  clsGlobalFunctions.NZ(dr("COLUMN_NAME"), "").ToString.ToUpper)
+            _DataBase_Indexes.Add(Standard.Components.clsGlobalFunctions.NZ(dr("TABLE_NAME"), "").ToString.ToUpper & "." &
+                                  Standard.Components.clsGlobalFunctions.NZ(dr("COLUMN_NAME"), "").ToString.ToUpper)
           Next
 
-        Case Enums.eDBMS.SQLServerLocal
+        Case Enums.eDBMS.eSQLServer
           ' SQL Server Local
           sqlQuery = "SELECT TABLE_NAME AS TABLE_NAME, COLUMN_NAME AS COLUMN_NAME FROM INFORMATION_SCHEMA.Indexes"
 
           ds = Access.GetDataSet(_OleDBConnection, sqlQuery, Me.CommandTimeout, False, Me.OleDBTransaction, True, 0)
 
           For Each dr As DataRow In ds.Tables(0).Rows
-            _DataBase_Indexes.Add(clsGlobalFunctions.NZ(dr("TABLE_NAME"), "").ToString.ToUpper & "." &
-                                  clsGlobalFunctions.NZ(dr("COLUMN_NAME"), "").ToString.ToUpper)
+            _DataBase_Indexes.Add(Standard.Components.clsGlobalFunctions.NZ(dr("TABLE_NAME"), "").ToString.ToUpper & "." &
+                                  Standard.Components.clsGlobalFunctions.NZ(dr("COLUMN_NAME"), "").ToString.ToUpper)
           Next
 
-        Case Enums.eDBMS.MySQL
+        Case Enums.eDBMS.eMySQL
 
-        Case Enums.eDBMS.Postgres
+        Case Enums.eDBMS.ePostGreSQL
           ' Postgres
           sqlQuery = "SELECT tnsp.nspname AS schema_name, trel.relname AS table_name, irel.relname AS index_name, " &
                              "array_to_string(array_agg (a.attname ORDER BY c.ordinality), ',') AS COLUMN_NAME " &
@@ -528,8 +528,8 @@ Public Class clsApplication_DataBase_Version
           ds = Access.GetDataSet(_OleDBConnection, sqlQuery, Me.CommandTimeout, False, Me.OleDBTransaction, True, 0)
 
           For Each dr As DataRow In ds.Tables(0).Rows
-            _DataBase_Indexes.Add(clsGlobalFunctions.NZ(dr("TABLE_NAME"), "").ToString.ToUpper & "." &
-                                  clsGlobalFunctions.NZ(dr("COLUMN_NAME"), "").ToString.ToUpper)
+            _DataBase_Indexes.Add(Standard.Components.clsGlobalFunctions.NZ(dr("TABLE_NAME"), "").ToString.ToUpper & "." &
+                                  Standard.Components.clsGlobalFunctions.NZ(dr("COLUMN_NAME"), "").ToString.ToUpper)
           Next
       End Select
 
@@ -752,7 +752,7 @@ Public Class clsApplication_DataBase_Version
             End If
 
             Select Case Access.DBMS(Me.OleDBConnection)
-              Case Enums.eDBMS.SQLServer
+              Case Enums.eDBMS.eSQLServer
                 If oField.DataType.FullName.Trim.ToUpper = "System.String".ToUpper AndAlso oField.FieldLength = 0 Then
                   blnUpdateDataType = True
                 End If
@@ -789,9 +789,9 @@ Public Class clsApplication_DataBase_Version
                 ' A failed second attempt does not stop the structure check.
                 If blnRet = False Then
                   Select Case DBMS
-                    Case Enums.eDBMS.Oracle, Enums.eDBMS.SQLServerLocal
+                    Case Enums.eDBMS.eOracle, Enums.eDBMS.eSQLServer
                       blnRet = True
-                    Case Enums.eDBMS.Postgres
+                    Case Enums.eDBMS.ePostGreSQL
                       blnRet = True
                   End Select
                 End If
@@ -802,7 +802,7 @@ Public Class clsApplication_DataBase_Version
             Select Case DBMS
               ' Defaults are set here only on fields that already existed, and only for these
               ' three systems.
-              Case Enums.eDBMS.SQLServer, Enums.eDBMS.Oracle, Enums.eDBMS.SQLServerLocal
+              Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eOracle, Enums.eDBMS.eSQLServer
                 sDefault = oField.DefaultValue.Trim
                 If sDefault <> "" Then
                   Access.SetDefaultFieldValue(_OleDBConnection, oTable.TableName, oField.FieldName, sDefault,
@@ -833,7 +833,7 @@ Public Class clsApplication_DataBase_Version
 
 
     Select Case DBMS
-      Case Enums.eDBMS.SQLServer, Enums.eDBMS.Oracle, Enums.eDBMS.Postgres, Enums.eDBMS.SQLServerLocal
+      Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL, Enums.eDBMS.eSQLServer
         ' On server systems existing indexes are always looked up; only an Access database that
         ' was just created skips the lookup.
         IsNewDataBase = False
@@ -891,9 +891,9 @@ Public Class clsApplication_DataBase_Version
         If oField.ExcludeIndex = True Then Continue For
 
         Select Case DBMS
-          Case Enums.eDBMS.Access
+          Case Enums.eDBMS.eAccess
             If oField.ExcludeIndexOnAccess = True Then Continue For
-          Case Enums.eDBMS.Oracle
+          Case Enums.eDBMS.eOracle
             If oField.ExcludeIndexOnOracle = True Then Continue For
         End Select
 
@@ -907,7 +907,7 @@ Public Class clsApplication_DataBase_Version
 
           ' On Oracle an index may exist under its generated name without being found by column,
           ' so it is also looked up by name.
-          If blnIndexExists = False And DBMS = Enums.eDBMS.Oracle Then
+          If blnIndexExists = False And DBMS = Enums.eDBMS.eOracle Then
             sIndexName = NORNERIO.MultiBaseCS.Tables.clsFunctions.GetIndexName(oTable.TableName, oField.FieldName)
             blnIndexExists = Me.ExistIndexByName(oTable.TableName, sIndexName)
           End If
@@ -916,7 +916,7 @@ Public Class clsApplication_DataBase_Version
         If blnIndexExists = False Then
           ' Indizes für diese Felder müssen nicht erzeugt werden
           Select Case DBMS
-            Case Enums.eDBMS.Oracle
+            Case Enums.eDBMS.eOracle
               ' im Gegensatz zu Access/SQLServer (dort wird für alle Felder mit Ausnahme der
               ' speziell ausgeschlossenen ein Index erzeugt), muss für Oracle explizit entschieden
               ' werden, welche Felder indiziert werden sollen.
@@ -966,7 +966,7 @@ Public Class clsApplication_DataBase_Version
 
         Else
           If oField.FieldSQLType.Trim.ToLower = "#geometry#" Then
-            If DBMS = Enums.eDBMS.Oracle Then
+            If DBMS = Enums.eDBMS.eOracle Then
               ' (11.03.2014) Räumliche Indizes rebuilden
               Access.Execute(_OleDBConnection, "ALTER INDEX " & sIndexName & " REBUILD",
                              Me.CommandTimeout, Me.OleDBTransaction, True)
@@ -993,7 +993,7 @@ Public Class clsApplication_DataBase_Version
     Dim sIndexName As String
     '11.17 für Postgres
     If Schema.Trim = "" Then
-      Schema = clsGlobalFunctions.NZ(Access.GetSchemaName(Me._OleDBConnection, "MultiBaseCS", Me.OleDBTransaction), "")
+      Schema = Standard.Components.clsGlobalFunctions.NZ(Access.GetSchemaName(Me._OleDBConnection, "MultiBaseCS", Me.OleDBTransaction), "")
       If Schema.Trim <> "" Then
         'Punkt nachsetzen
         Schema = Schema & "."
@@ -1001,7 +1001,7 @@ Public Class clsApplication_DataBase_Version
     End If
 
     Select Case DBMS
-      Case Enums.eDBMS.Access
+      Case Enums.eDBMS.eAccess
         ' Access gets no multi-column indexes; 1 is not an error.
         Return 1
     End Select
@@ -1029,11 +1029,11 @@ Public Class clsApplication_DataBase_Version
       ' Only indexes introduced after the database's old version and meant for this system or all
       ' systems are handled.
       If OldTableVersion < oMultiIndex.TableVersion Then
-        If oMultiIndex.DBMS = Enums.eDBMS.Independent Or oMultiIndex.DBMS = DBMS Then
+        If oMultiIndex.DBMS = NORNERIO.MultiBaseCS.Tables.DBMSTables.Any Or oMultiIndex.DBMS = DBMS Then
 
           sIndexName = oMultiIndex.Name
           Select Case DBMS
-            Case Enums.eDBMS.Oracle
+            Case Enums.eDBMS.eOracle
               ' Oracle index names use the prefix "I_" instead of "Index_".
               sIndexName = sIndexName.Replace("Index_", "I_")
           End Select
@@ -1048,23 +1048,23 @@ Public Class clsApplication_DataBase_Version
           If Access.ExistIndexByName(_OleDBConnection, oMultiIndex.TableName, sIndexName, Me.CommandTimeout, Me.OleDBTransaction) = False Then
             ' Index wurde noch nicht erzeugt
             Select Case DBMS
-              Case Enums.eDBMS.SQLServerLocal
+              Case Enums.eDBMS.eSQLServer
                 sSQL = "CREATE NONCLUSTERED INDEX [" & sIndexName & "] " &
                        "ON " & Schema & "[" & oMultiIndex.TableName & "] (" & oMultiIndex.MultiIndexSQL & ")"
                 Access.Execute(_OleDBConnection, sSQL, Me.CommandTimeout, Me.OleDBTransaction, True)
-              Case Enums.eDBMS.SQLServer
+              Case Enums.eDBMS.eSQLServer
                 sSQL = "CREATE NONCLUSTERED INDEX [" & sIndexName & "] " &
                        "ON " & Schema & "[" & oMultiIndex.TableName & "] (" & oMultiIndex.MultiIndexSQL & ") " &
                        "WITH (PAD_INDEX = OFF, STATISTICS_NORECOMPUTE = OFF, SORT_IN_TEMPDB = OFF, DROP_EXISTING = OFF, ONLINE = OFF, " &
                        "ALLOW_ROW_LOCKS = ON, ALLOW_PAGE_LOCKS = ON) ON [PRIMARY]"
                 Access.Execute(_OleDBConnection, sSQL, Me.CommandTimeout, Me.OleDBTransaction, True)
-              Case Enums.eDBMS.Oracle
+              Case Enums.eDBMS.eOracle
                 sSQL = "CREATE INDEX " & sIndexName &
                        " ON " & Schema & oMultiIndex.TableName &
                        " (" & oMultiIndex.MultiIndexSQL & ")"
                 ' The whole statement is upper-cased, including MultiIndexSQL.
                 Access.Execute(_OleDBConnection, sSQL.ToUpper, Me.CommandTimeout, Me.OleDBTransaction, True)
-              Case Enums.eDBMS.Postgres
+              Case Enums.eDBMS.ePostGreSQL
                 ' IF NOT EXISTS keeps a repeated run from failing when the name check missed an
                 ' index.
                 sSQL = "CREATE INDEX IF NOT EXISTS " & sIndexName &
@@ -1089,7 +1089,7 @@ Public Class clsApplication_DataBase_Version
 
     Select Case DBMS
       ' Access and local SQL Server get no views; 1 is not an error.
-      Case Enums.eDBMS.Access, Enums.eDBMS.SQLServerLocal
+      Case Enums.eDBMS.eAccess, Enums.eDBMS.eSQLServer
         Return 1
     End Select
 
@@ -1113,7 +1113,7 @@ Public Class clsApplication_DataBase_Version
       If oView Is Nothing Then Continue For
 
       If OldTableVersion < oView.TableVersion Then
-        If oView.DBMS = Enums.eDBMS.Independent Or oView.DBMS = DBMS Then
+        If oView.DBMS = NORNERIO.MultiBaseCS.Tables.DBMSTables.Any Or oView.DBMS = DBMS Then
           ' Views flagged for deletion on check are dropped so they are recreated from the current
           ' SQLStatement.
           If Access.ExistView(_OleDBConnection, oView.Name, Me.OleDBTransaction) = True And oView.IsDeleteViewOnCheck = True Then
@@ -1123,17 +1123,17 @@ Public Class clsApplication_DataBase_Version
           If Access.ExistView(_OleDBConnection, oView.Name, Me.OleDBTransaction) = False Then
 
             Select Case DBMS
-              Case Enums.eDBMS.SQLServer, Enums.eDBMS.Access
+              Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eAccess
                 sSQL = "CREATE VIEW " & oView.Name & " AS " & oView.SQLStatement
                 Access.Execute(_OleDBConnection, sSQL, Me.CommandTimeout, Me.OleDBTransaction, True)
 
-              Case Enums.eDBMS.Oracle
+              Case Enums.eDBMS.eOracle
                 sSQL = "CREATE OR REPLACE VIEW " & oView.Name & " AS " & oView.SQLStatement
                 ' The whole statement is upper-cased, so any quoted names or literals in the view
                 ' text must already be upper case to stay unchanged.
                 Access.Execute(_OleDBConnection, sSQL.ToUpper, Me.CommandTimeout, Me.OleDBTransaction, True)
 
-              Case Enums.eDBMS.Postgres
+              Case Enums.eDBMS.ePostGreSQL
                 sSQL = "CREATE OR REPLACE VIEW " & oView.Name & " AS " & oView.SQLStatement
                 Access.Execute(_OleDBConnection, sSQL.ToUpper, Me.CommandTimeout, Me.OleDBTransaction, True)
 
@@ -1154,13 +1154,13 @@ Public Class clsApplication_DataBase_Version
     Dim sSQL As String
 
     Select Case DBMS
-      Case Enums.eDBMS.Access, Enums.eDBMS.SQLServerLocal
+      Case Enums.eDBMS.eAccess, Enums.eDBMS.eSQLServer
         Return 1
     End Select
 
     ' create/replace TRIGGER FUNCTIONS
     Select Case DBMS
-      Case Enums.eDBMS.Postgres
+      Case Enums.eDBMS.ePostGreSQL
         oTriggerProcedures = New clsTriggerProcedures
 
         If Not oProgress Is Nothing Then
@@ -1181,7 +1181,7 @@ Public Class clsApplication_DataBase_Version
           If oTriggerProcedure Is Nothing Then Continue For
 
           If OldTableVersion < oTriggerProcedure.TableVersion Then
-            If oTriggerProcedure.DBMS = Enums.eDBMS.Postgres Then
+            If oTriggerProcedure.DBMS = Enums.eDBMS.ePostGreSQL Then
               sSQL = "CREATE OR REPLACE FUNCTION " & oTriggerProcedure.Name & "() RETURNS trigger AS $BODY$ " & oTriggerProcedure.DeclareSQL & " " _
                      & "BEGIN " & oTriggerProcedure.TriggerProcedureSQL & " " _
                      & "END; $BODY$ LANGUAGE plpgsql;"
@@ -1213,7 +1213,7 @@ Public Class clsApplication_DataBase_Version
       ' Only triggers introduced after the old version and meant for this system or all systems
       ' are handled.
       If OldTableVersion >= oTrigger.TableVersion Then Continue For
-      If oTrigger.DBMS <> Enums.eDBMS.Independent AndAlso oTrigger.DBMS <> DBMS Then Continue For
+      If oTrigger.DBMS <> NORNERIO.MultiBaseCS.Tables.DBMSTables.Any AndAlso oTrigger.DBMS <> DBMS Then Continue For
 
 
       ' Bei Oracle werden Trigger als Schema-Objekte behandelt. Das hat den Vorteil,
@@ -1224,7 +1224,7 @@ Public Class clsApplication_DataBase_Version
       ' ein CREATE OR REPLACE
 
       Select Case Me.DBMS
-        Case Enums.eDBMS.Oracle
+        Case Enums.eDBMS.eOracle
           sSQL = "CREATE OR REPLACE TRIGGER  " & oTrigger.Name & " " & oTrigger.SQLStatement
           Access.Execute(_OleDBConnection, sSQL.ToUpper, Me.CommandTimeout, Me.OleDBTransaction, True)
 
@@ -1237,12 +1237,12 @@ Public Class clsApplication_DataBase_Version
 
           If Access.ExistTrigger(_OleDBConnection, oTrigger.TableName, oTrigger.Name, Me.OleDBTransaction) = False Then
             Select Case DBMS
-              Case Enums.eDBMS.SQLServer
+              Case Enums.eDBMS.eSQLServer
                 sSQL = "CREATE TRIGGER " & oTrigger.Name & " ON " &
                        oTrigger.TableName & " " & oTrigger.SQLStatement
                 Access.Execute(_OleDBConnection, sSQL, Me.CommandTimeout, Me.OleDBTransaction, True)
 
-              Case Enums.eDBMS.Postgres
+              Case Enums.eDBMS.ePostGreSQL
                 sSQL = "CREATE TRIGGER " & oTrigger.Name & " " & oTrigger.SQLStatement
                 Access.Execute(_OleDBConnection, sSQL.ToUpper, Me.CommandTimeout, Me.OleDBTransaction, True)
 
@@ -1297,7 +1297,7 @@ Public Class clsApplication_DataBase_Version
           enDeletedObject = clsDeletedObject.eType.Table
       End Select
       Select Case DBMS
-        Case Enums.eDBMS.Access, Enums.eDBMS.SQLServerLocal
+        Case Enums.eDBMS.eAccess, Enums.eDBMS.eSQLServer
           Select Case enDeletedObject
             Case clsDeletedObject.eType.View, clsDeletedObject.eType.Trigger
               ' Views and triggers do not exist on Access or local SQL Server; the jump continues
@@ -1321,7 +1321,7 @@ Public Class clsApplication_DataBase_Version
         If OldTableVersion < oDeletedObject.TableVersion OrElse oDeletedObject.TableVersion = 0 Then
           Select Case oDeletedObject.Type
             Case clsDeletedObject.eType.Table
-              If oDeletedObject.DBMS = Enums.eDBMS.Independent Or oDeletedObject.DBMS = DBMS Then
+              If oDeletedObject.DBMS = NORNERIO.MultiBaseCS.Tables.DBMSTables.Any Or oDeletedObject.DBMS = DBMS Then
                 If ExistTable(oDeletedObject.Name) = True Then
                   ' Keys are dropped before the table so that references do not block the drop.
                   Access.DeleteForeignKey(_OleDBConnection, oDeletedObject.Name, Me.CommandTimeout, Me.OleDBTransaction)
@@ -1336,7 +1336,7 @@ Public Class clsApplication_DataBase_Version
               End If
 
             Case clsDeletedObject.eType.Field
-              If oDeletedObject.DBMS = Enums.eDBMS.Independent Or oDeletedObject.DBMS = DBMS Then
+              If oDeletedObject.DBMS = NORNERIO.MultiBaseCS.Tables.DBMSTables.Any Or oDeletedObject.DBMS = DBMS Then
                 If ExistField(oDeletedObject.TableName, oDeletedObject.Name) = True Then
                   Access.DeleteField(_OleDBConnection, oDeletedObject.TableName, oDeletedObject.Name, Me.CommandTimeout, Me.OleDBTransaction)
                   If Not _DataBase_Fields Is Nothing Then
@@ -1346,11 +1346,11 @@ Public Class clsApplication_DataBase_Version
               End If
 
             Case clsDeletedObject.eType.Index
-              If oDeletedObject.DBMS = Enums.eDBMS.Independent OrElse oDeletedObject.DBMS = DBMS Then
+              If oDeletedObject.DBMS = NORNERIO.MultiBaseCS.Tables.DBMSTables.Any OrElse oDeletedObject.DBMS = DBMS Then
                 Select Case DBMS
                   ' On Oracle an index is found first by column; failing that, it is found by its
                   ' generated name.
-                  Case Enums.eDBMS.Oracle
+                  Case Enums.eDBMS.eOracle
                     If ExistIndex(oDeletedObject.TableName, oDeletedObject.Name) = True Then
                       sconstraintname = Access.ExistIndex(_OleDBConnection, oDeletedObject.TableName, oDeletedObject.Name, Me.CommandTimeout, Me.OleDBTransaction, False)
                       Access.DeleteIndex(_OleDBConnection, oDeletedObject.TableName, sconstraintname, Me.CommandTimeout, Me.OleDBTransaction)
@@ -1365,7 +1365,7 @@ Public Class clsApplication_DataBase_Version
 
                     End If
                   ' On Postgres indexes are found only by their generated name.
-                  Case Enums.eDBMS.Postgres
+                  Case Enums.eDBMS.ePostGreSQL
                     sconstraintname = NORNERIO.MultiBaseCS.Tables.clsFunctions.GetIndexName(oDeletedObject.TableName, oDeletedObject.Name).Trim.ToUpper
                     If ExistIndexByName(oDeletedObject.TableName, sconstraintname) = True Then
                       Access.DeleteIndex(_OleDBConnection, oDeletedObject.TableName, sconstraintname, Me.CommandTimeout, Me.OleDBTransaction)
@@ -1388,10 +1388,10 @@ Public Class clsApplication_DataBase_Version
 
             Case clsDeletedObject.eType.Trigger
               Select Case DBMS
-                Case Enums.eDBMS.Access
+                Case Enums.eDBMS.eAccess
 
                 Case Else
-                  If oDeletedObject.DBMS = Enums.eDBMS.Independent Or oDeletedObject.DBMS = DBMS Then
+                  If oDeletedObject.DBMS = NORNERIO.MultiBaseCS.Tables.DBMSTables.Any Or oDeletedObject.DBMS = DBMS Then
                     If Access.ExistTrigger(_OleDBConnection, oDeletedObject.TableName, oDeletedObject.Name, Me.OleDBTransaction) = True Then
                       ' The trigger is disabled before it is dropped.
                       Access.DisableTrigger(_OleDBConnection, oDeletedObject.TableName, oDeletedObject.Name, Me.CommandTimeout, Me.OleDBTransaction)
@@ -1401,13 +1401,13 @@ Public Class clsApplication_DataBase_Version
               End Select
 
             Case clsDeletedObject.eType.View
-              If oDeletedObject.DBMS = Enums.eDBMS.Independent Or oDeletedObject.DBMS = DBMS Then
+              If oDeletedObject.DBMS = NORNERIO.MultiBaseCS.Tables.DBMSTables.Any Or oDeletedObject.DBMS = DBMS Then
                 If Access.ExistView(_OleDBConnection, oDeletedObject.Name, Nothing) = True Then
                   Access.DeleteView(_OleDBConnection, oDeletedObject.Name, Me.CommandTimeout, Me.OleDBTransaction)
                 End If
               End If
             Case clsDeletedObject.eType.Constraint
-              If oDeletedObject.DBMS = Enums.eDBMS.Independent Or oDeletedObject.DBMS = DBMS Then
+              If oDeletedObject.DBMS = NORNERIO.MultiBaseCS.Tables.DBMSTables.Any Or oDeletedObject.DBMS = DBMS Then
                 If Access.ExistConstraint(_OleDBConnection, oDeletedObject.TableName, oDeletedObject.Name, Me.OleDBTransaction) = True Then
                   Access.DeleteConstraint(_OleDBConnection, oDeletedObject.TableName, oDeletedObject.Name, Me.CommandTimeout, Me.OleDBTransaction)
                 End If
@@ -1449,7 +1449,7 @@ SkipProcess:
       If oSQLStatement.WorkTime <> WorkTime Then Continue For
 
       If OldTableVersion < oSQLStatement.TableVersion Then
-        If oSQLStatement.DBMS = Enums.eDBMS.Independent Or oSQLStatement.DBMS = DBMS Then
+        If oSQLStatement.DBMS = NORNERIO.MultiBaseCS.Tables.DBMSTables.Any Or oSQLStatement.DBMS = DBMS Then
           ' Statements bound to a table are skipped while that table does not exist.
           If oSQLStatement.TableName <> "" Then
             If Access.ExistTable(_OleDBConnection, oSQLStatement.TableName, Nothing, False) = False Then
@@ -1473,7 +1473,7 @@ SkipProcess:
 
     ' Access gets no foreign-key constraints here.
     Select Case DBMS
-      Case Enums.eDBMS.Access
+      Case Enums.eDBMS.eAccess
         Exit Sub
     End Select
 
@@ -1501,14 +1501,14 @@ SkipProcess:
         ' Existing constraints are left as they are; only missing ones are added.
         If Access.ExistConstraint(_OleDBConnection, oConstraint.ForeignTableName, oConstraint.ConstraintName, Me.OleDBTransaction) = False Then
           Select Case DBMS
-            Case Enums.eDBMS.SQLServer, Enums.eDBMS.SQLServerLocal
+            Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServer
               sSQL = "ALTER TABLE " & oConstraint.ForeignTableName &
                      " ADD CONSTRAINT " & oConstraint.ConstraintName &
                      " FOREIGN KEY (" & oConstraint.ForeignFieldName & ")" &
                      " REFERENCES " & oConstraint.PrimaryTableName & "(" & oConstraint.PrimaryFieldName & ")"
               Access.Execute(_OleDBConnection, sSQL, Me.CommandTimeout, Me.OleDBTransaction, True)
               '#####################################################################################
-            Case Enums.eDBMS.Oracle
+            Case Enums.eDBMS.eOracle
               sSQL = "ALTER TABLE " & oConstraint.ForeignTableName &
                      " ADD CONSTRAINT " & oConstraint.ConstraintName &
                      " FOREIGN KEY (" & oConstraint.ForeignFieldName & ")" &
@@ -1529,7 +1529,7 @@ SkipProcess:
 
 
     ' Defaults and NULL backfill are applied only on SQL Server.
-    If Not DBMS = Enums.eDBMS.SQLServer Then Return 0
+    If Not DBMS = Enums.eDBMS.eSQLServer Then Return 0
 
     For i = 0 To oTables.Count - 1
       ' This counting pass uses the same filters as the update pass below, so the steps match the
@@ -1635,7 +1635,7 @@ SkipProcess:
     ' A data change that applies only to databases older than version 333. Its result is passed
     ' on, and CheckDataBase aborts on a negative value.
     If OldTableVersion < 333 Then
-      lngRet = Access.Execute(_OleDBConnection, "UPDATE tblArten SET Flag_DownloadQuery=" & clsGlobalFunctions.FormatBoolean(True, Me._OleDBConnection) & " WHERE ID_Gruppe=42 AND ID_Artentyp >= 140", Me.CommandTimeout, Me.OleDBTransaction, True)
+      lngRet = Access.Execute(_OleDBConnection, "UPDATE tblArten SET Flag_DownloadQuery=" & Standard.Components.clsGlobalFunctions.FormatBoolean(True, Me._OleDBConnection) & " WHERE ID_Gruppe=42 AND ID_Artentyp >= 140", Me.CommandTimeout, Me.OleDBTransaction, True)
     End If
 
     Return lngRet
@@ -1697,7 +1697,7 @@ SkipProcess:
       lngOldTableVersion = Me.Parameter.TableVersion
 
       Select Case DBMS
-        Case Enums.eDBMS.Access
+        Case Enums.eDBMS.eAccess
           ' Backup der Datenbank erstellen
           Dim acc As OleDb.OleDbConnection = TryCast(_OleDBConnection, OleDb.OleDbConnection)
           If acc Is Nothing Then Return -1
@@ -1767,7 +1767,7 @@ SkipProcess:
 
       ' A schema name gets a trailing dot so it can prefix table names directly, e.g. schema "S"
       ' gives "S." and "S.tblX".
-      Dim sSchema As String = clsGlobalFunctions.NZ(Access.GetSchemaName(_OleDBConnection, "MultiBaseCS", Me.OleDBTransaction), "")
+      Dim sSchema As String = Standard.Components.clsGlobalFunctions.NZ(Access.GetSchemaName(_OleDBConnection, "MultiBaseCS", Me.OleDBTransaction), "")
       If sSchema.Trim <> "" Then sSchema &= "."
 
       Functions.Disable_Lock(_OleDBConnection, clsEnums.eLockEntity.Beobachtungen, Me.CommandTimeout, Me.OleDBTransaction, True)
@@ -1793,7 +1793,7 @@ SkipProcess:
         ' q) Sichten löschen                  und
         ' t) Stored Procedures und Funktionen löschen/anlegen
         If Not IsNewDataBase Then
-          lngRet = Me.CheckDataBase_SQLStatements(oProgress, lngOldTableVersion, clsSQLStatement.eWorkTime.BeforeCreate)
+          lngRet = Me.CheckDataBase_SQLStatements(oProgress, lngOldTableVersion, clsSQLStatement.eWorkTime.BeforeTableStructure)
           If lngRet < 0 Then Return lngRet
         End If
 
@@ -1810,7 +1810,7 @@ SkipProcess:
         If lngRet < 0 Then Return lngRet
 
         ' k) Datenbankfunktionen ausführen
-        lngRet = Me.CheckDataBase_SQLStatements(oProgress, lngOldTableVersion, clsSQLStatement.eWorkTime.IndexesCreated)
+        lngRet = Me.CheckDataBase_SQLStatements(oProgress, lngOldTableVersion, clsSQLStatement.eWorkTime.AfterTableStructure)
         If lngRet < 0 Then Return lngRet
       End If
 
@@ -1846,7 +1846,7 @@ SkipProcess:
 
       If blnExecuteTableUpdate = True Then
         'q) Datenbankfunktionen ausführen
-        lngRet = Me.CheckDataBase_SQLStatements(oProgress, lngOldTableVersion, clsSQLStatement.eWorkTime.AfterCreate)
+        lngRet = Me.CheckDataBase_SQLStatements(oProgress, lngOldTableVersion, clsSQLStatement.eWorkTime.BeforeSpecialFunctions)
         If lngRet < 0 Then Return lngRet
       End If
 
@@ -1864,7 +1864,7 @@ SkipProcess:
 
       If blnExecuteTableUpdate = True Then
         'n) Datenbankfunktionen ausführen
-        lngRet = Me.CheckDataBase_SQLStatements(oProgress, lngOldTableVersion, clsSQLStatement.eWorkTime.StandardValuesCreated)
+        lngRet = Me.CheckDataBase_SQLStatements(oProgress, lngOldTableVersion, clsSQLStatement.eWorkTime.AfterSpecialFunctions)
         If lngRet < 0 Then Return lngRet
       End If
 

@@ -90,7 +90,7 @@ Public Class clsApplication_Database
     Public ReadOnly Property IsServerDataBase As Boolean
         Get
             Select Case DBMS
-                Case Enums.eDBMS.SQLServer, Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL, Enums.eDBMS.MariaDB
+                Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL, Enums.eDBMS.eMySQL
                     Return True
             End Select
             Return False
@@ -325,7 +325,7 @@ Public Class clsApplication_Database
     Public ReadOnly Property Schema As String
         Get
             Select Case Me._DBMS
-                Case Enums.eDBMS.SQLServer
+                Case Enums.eDBMS.eSQLServer
                     Return "dbo."
             End Select
             Return ""
@@ -334,7 +334,7 @@ Public Class clsApplication_Database
     Public ReadOnly Property MaxSQLListIDs As Integer
         Get
             Select Case Me._DBMS
-                Case Enums.eDBMS.Oracle
+                Case Enums.eDBMS.eOracle
                     ' Oracle rejects IN lists of more than 1000 expressions, and 900 stays below
                     ' that.
                     Return 900
@@ -345,9 +345,9 @@ Public Class clsApplication_Database
     Public ReadOnly Property MaxQueryLength As Integer
         Get
             Select Case _DBMS
-                Case Enums.eDBMS.Oracle
+                Case Enums.eDBMS.eOracle
                     Return 10000
-                Case Enums.eDBMS.Access
+                Case Enums.eDBMS.eAccess
                     Return 5000
             End Select
             Return 10000
@@ -375,7 +375,7 @@ Public Class clsApplication_Database
         Get
             ' Access uses the fixed table tblFilterOrte and never creates a per-user one.
             Select Case Me._DBMS
-                Case Enums.eDBMS.Access
+                Case Enums.eDBMS.eAccess
                     Return "tblFilterOrte"
             End Select
             Me.CheckTempTable(clsEnums.eTempTableType.FilterOrte)
@@ -550,7 +550,7 @@ Public Class clsApplication_Database
         Get
             Dim sTemp As String = ""
             Select Case DBMS
-                Case Enums.eDBMS.SQLServer, Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL, Enums.eDBMS.MariaDB
+                Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL, Enums.eDBMS.eMySQL
                     sTemp = Instance
                     If Not sTemp.Trim = "" Then
                         If Not sTemp.EndsWith("\") Then sTemp &= "\"
@@ -564,7 +564,7 @@ Public Class clsApplication_Database
     Public Function GetPostgreSQLDBName(Username As String, Password As String) As String
         Dim Connection As New System.Text.StringBuilder
 
-        If DBMS <> Enums.eDBMS.PostgreSQL Then Return ""
+        If DBMS <> Enums.eDBMS.ePostGreSQL Then Return ""
 
         Dim udlData As New Standard.Components.clsUDLData
 
@@ -597,7 +597,7 @@ Public Class clsApplication_Database
         Get
             Dim sInstance As String
             Select Case DBMS
-                Case Enums.eDBMS.PostgreSQL
+                Case Enums.eDBMS.ePostGreSQL
                     Dim Server As String
                     Dim udlData As New Standard.Components.clsUDLData
 
@@ -613,13 +613,13 @@ Public Class clsApplication_Database
                     sInstance = NZ(Access.ExecuteScalar(_OleDBConnection, "SELECT inet_server_port()", _CommandTimeOut, _OleDBTransaction, True), "").ToString
                     If sInstance.Trim = "" Then sInstance = udlData.InstanceName
                     Return Server & sInstance
-                Case Enums.eDBMS.SQLServer
+                Case Enums.eDBMS.eSQLServer
                     ' SERVERPROPERTY('ServerName') returns the machine name, with "\instance" for
                     ' named instances.
                     sInstance = NZ(Access.ExecuteScalar(_OleDBConnection, "SELECT SERVERPROPERTY ('ServerName')", _CommandTimeOut, _OleDBTransaction, True), "").ToString
                     Return sInstance
 
-                Case Enums.eDBMS.Oracle
+                Case Enums.eDBMS.eOracle
                     Dim Server As String
                     Dim udlData As New Standard.Components.clsUDLData
 
@@ -801,7 +801,7 @@ Public Class clsApplication_Database
         udlData.FromConnection(_OleDBConnection)
         Me._Hostname = udlData.HostName
         Select Case _Acc.DBMS(_OleDBConnection)
-            Case Enums.eDBMS.PostgreSQL
+            Case Enums.eDBMS.ePostGreSQL
                 ServerPort = Access.ExecuteScalar(_OleDBConnection, "SELECT inet_server_port()", _CommandTimeOut, _OleDBTransaction, True)
                 ' The port is appended only when the host name has none yet, for example "dbhost"
                 ' becomes "dbhost:5432".
@@ -867,17 +867,17 @@ Public Class clsApplication_Database
     End Sub
     Private Sub SetDataBaseName()
         Select Case Me._DBMS
-            Case Enums.eDBMS.SQLServer
+            Case Enums.eDBMS.eSQLServer
                 _DataBaseName = Access.ExecuteScalar(_OleDBConnection, "SELECT DB_NAME() AS DataBaseName", _CommandTimeOut, _OleDBTransaction, False)
-            Case Enums.eDBMS.FileMaker
+            Case Enums.eDBMS.eSQLServerCompact
                 _DataBaseName = System.IO.Path.GetFileName(_DataBasePath)
-            Case Enums.eDBMS.PostgreSQL
+            Case Enums.eDBMS.ePostGreSQL
                 _DataBaseName = Access.ExecuteScalar(_OleDBConnection, "SELECT current_database() AS DataBaseName", _CommandTimeOut, _OleDBTransaction, False)
-            Case Enums.eDBMS.Oracle
+            Case Enums.eDBMS.eOracle
                 ' For Oracle the schema user name, in upper case, serves as database name.
                 Dim sTemp = Standard.Components.clsGlobalFunctions.NZ(Access.ExecuteScalar(_OleDBConnection, "SELECT USERNAME FROM user_users", _CommandTimeOut, _OleDBTransaction, False), "").ToString
                 _DataBaseName = sTemp.ToUpper
-            Case Enums.eDBMS.Access
+            Case Enums.eDBMS.eAccess
                 _DataBaseName = System.IO.Path.GetFileName(_DataBasePath)
         End Select
     End Sub
@@ -934,7 +934,7 @@ Public Class clsApplication_Database
         ' Only these systems are accepted. MariaDB is not among them, so such a connection is
         ' refused here although IsServerDataBase and DataBaseNameWithInstance list it.
         Select Case _Acc.DBMS(oConnect)
-            Case Enums.eDBMS.Access, Enums.eDBMS.SQLServer, Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL, Enums.eDBMS.FileMaker
+            Case Enums.eDBMS.eAccess, Enums.eDBMS.eSQLServer, Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL, Enums.eDBMS.eSQLServerCompact
                 ' OK
             Case Else
                 ErrorMsg = "Dieses Datenbanksystem kann nicht für MultiBaseCS verwendet werden."
@@ -953,16 +953,16 @@ Public Class clsApplication_Database
             Select Case Me._AppType
                 Case clsEnums.eAppType.Home, clsEnums.eAppType.Professional
                     Select Case Access.DBMS(oConnect)
-                        Case Enums.eDBMS.SQLServer, Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
                             sDBInstance = ""
                             Select Case Access.DBMS(oConnect)
-                                Case Enums.eDBMS.SQLServer
+                                Case Enums.eDBMS.eSQLServer
                                     sDBInstance = Access.ExecuteScalar(oConnect, "SELECT SERVERPROPERTY ('MachineName')", 30, Nothing, True)
-                                Case Enums.eDBMS.Oracle
+                                Case Enums.eDBMS.eOracle
                                     UDLData = New Standard.Components.clsUDLData
                                     UDLData.FromConnection(oConnect)
                                     sDBInstance = UDLData.HostName
-                                Case Enums.eDBMS.PostgreSQL
+                                Case Enums.eDBMS.ePostGreSQL
                                     UDLData = New Standard.Components.clsUDLData
                                     UDLData.FromConnection(oConnect)
                                     sDBInstance = UDLData.HostName
@@ -974,7 +974,7 @@ Public Class clsApplication_Database
                     End Select
             End Select
             Select Case Access.DBMS(oConnect)
-                Case Enums.eDBMS.SQLServer
+                Case Enums.eDBMS.eSQLServer
                     ' Moves SQL Server tables out of non-dbo schemas into dbo, because the Schema
                     ' property prefixes every SQL Server name with "dbo.". Quotes in schema and
                     ' table names are doubled inside the literal.
@@ -995,11 +995,11 @@ Public Class clsApplication_Database
                 If Not Access.ExistIndexByName(oConnect, "tblErrorLog", "Index_Error", 0, Nothing) And Not Access.ExistIndexByName(oConnect, "tblErrorLog", "I_Error", 0, Nothing) Then
                     Dim multiIndex As New Tables.clsMultiIndex(310, "Index_Error", "tblErrorLog", "AppVersion ASC, ErrDescription ASC, ErrSource ASC, Procedur ASC", Nothing)
                     Select Case Access.DBMS(oConnect)
-                        Case Enums.eDBMS.FileMaker
+                        Case Enums.eDBMS.eSQLServerCompact
                             sCreateIndexSQL = "CREATE NONCLUSTERED INDEX [" & multiIndex.Name & "] ON [" & multiIndex.TableName & "] (" & multiIndex.MultiIndexSQL & ")"
-                        Case Enums.eDBMS.SQLServer
+                        Case Enums.eDBMS.eSQLServer
                             sCreateIndexSQL = "CREATE NONCLUSTERED INDEX [" & multiIndex.Name & "] ON " & Me.Schema & "[" & multiIndex.TableName & "] (" & multiIndex.MultiIndexSQL & ") WITH (PAD_INDEX = OFF, STATISTICS_NORECOMPUTE = OFF, SORT_IN_TEMPDB = OFF, DROP_EXISTING = OFF, ONLINE = OFF, ALLOW_ROW_LOCKS = ON, ALLOW_PAGE_LOCKS = ON) ON [PRIMARY]"
-                        Case Enums.eDBMS.Oracle
+                        Case Enums.eDBMS.eOracle
                             sCreateIndexSQL = "CREATE INDEX " & multiIndex.Name & " ON " & Me.Schema & multiIndex.TableName & " (" & multiIndex.MultiIndexSQL & ")"
                     End Select
                     Access.Execute(oConnect, sCreateIndexSQL, 0, Nothing, True)
@@ -1076,7 +1076,7 @@ Public Class clsApplication_Database
             Exit Sub
         End If
         Select Case DBMS
-            Case Enums.eDBMS.Oracle
+            Case Enums.eDBMS.eOracle
                 ' Oracle branch only. It lists global temporary tables in this schema whose age
                 ' rounds to at least one day, so anything created half a day or more ago is
                 ' dropped. For example, an age of 13 hours gives 0.54 days, which rounds to 1 and
@@ -1135,7 +1135,7 @@ Public Class clsApplication_Database
             Select Case TempTableType
                 Case clsEnums.eTempTableType.FilterDaten
                     Select Case DBMS
-                        Case Enums.eDBMS.SQLServer
+                        Case Enums.eDBMS.eSQLServer
                             ' A regular table named per user, not a # temp table, so it outlives
                             ' the batch and the connection.
                             sCreateTempTableSQL = "CREATE TABLE [" & Me.User.FilterTableName.Trim & "] (GUID_Daten uniqueidentifier PRIMARY KEY, Flag_Filter Bit)"
@@ -1165,7 +1165,7 @@ Public Class clsApplication_Database
                                 End If
                             Catch ex As Exception
                             End Try
-                        Case Enums.eDBMS.PostgreSQL
+                        Case Enums.eDBMS.ePostGreSQL
                             ' A PostgreSQL temp table lives only for this session and disappears
                             ' when the connection closes, which is why its existence is checked on
                             ' every use. ON COMMIT PRESERVE ROWS keeps the rows across the commits
@@ -1190,7 +1190,7 @@ Public Class clsApplication_Database
                                 sCreateTempTableSQL = "CREATE INDEX Index_Flag_Filter ON " & Me.User.FilterTableName.Trim & " (Flag_Filter)"
                                 Me._Acc.Execute(_OleDBConnection, sCreateTempTableSQL, _CommandTimeOut, _OleDBTransaction, True)
                             End If
-                        Case Enums.eDBMS.Oracle
+                        Case Enums.eDBMS.eOracle
                             ' The name is quoted in upper case. Oracle folds unquoted identifiers
                             ' to upper case, so later unquoted references resolve to this table. A
                             ' global temporary table keeps its definition, while its rows are
@@ -1207,7 +1207,7 @@ Public Class clsApplication_Database
                     End Select
                 Case clsEnums.eTempTableType.FilterOrte
                     Select Case DBMS
-                        Case Enums.eDBMS.SQLServer
+                        Case Enums.eDBMS.eSQLServer
                             sCreateTempTableSQL = "CREATE TABLE [" & Me.User.FilterTableName_Orte.Trim & "] (GUID_Ort uniqueidentifier PRIMARY KEY, Flag_Filter Bit)"
                             Do
                                 Me._Acc.Execute(_OleDBConnection, sCreateTempTableSQL, _CommandTimeOut, _OleDBTransaction, True)
@@ -1231,7 +1231,7 @@ Public Class clsApplication_Database
                                 End If
                             Catch ex As Exception
                             End Try
-                        Case Enums.eDBMS.PostgreSQL
+                        Case Enums.eDBMS.ePostGreSQL
                             sCreateTempTableSQL = "CREATE TEMP TABLE IF NOT EXISTS " & Me.User.FilterTableName_Orte.Trim & " (GUID_Ort UUID PRIMARY KEY, Flag_Filter SMALLINT) ON COMMIT PRESERVE ROWS"
                             Do
                                 Me._Acc.Execute(_OleDBConnection, sCreateTempTableSQL, _CommandTimeOut, _OleDBTransaction, True)
@@ -1256,7 +1256,7 @@ Public Class clsApplication_Database
                                 sCreateTempTableSQL = "CREATE INDEX Index_Flag_Filter_Orte ON " & Me.User.FilterTableName_Orte.Trim & " (Flag_Filter)"
                                 Me._Acc.Execute(_OleDBConnection, sCreateTempTableSQL, _CommandTimeOut, _OleDBTransaction, True)
                             End If
-                        Case Enums.eDBMS.Oracle
+                        Case Enums.eDBMS.eOracle
                             sCreateTempTableSQL = "CREATE GLOBAL TEMPORARY TABLE """ & Me.User.FilterTableName_Orte.Trim.ToUpper & """ (GUID_Ort VARCHAR2(38) PRIMARY KEY, Flag_Filter NUMBER(1)) ON COMMIT PRESERVE ROWS" ' OK
                             Me._Acc.Execute(_OleDBConnection, sCreateTempTableSQL, _CommandTimeOut, _OleDBTransaction, True)
                             If Me._Acc.ExistTable(_OleDBConnection, Me.User.FilterTableName_Orte.Trim.ToUpper, _OleDBTransaction, True) = False Then
@@ -1294,7 +1294,7 @@ Public Class clsApplication_Database
         Dim Backup As Boolean = False
 
         Select Case DBMS
-            Case Enums.eDBMS.SQLServer, Enums.eDBMS.PostgreSQL
+            Case Enums.eDBMS.eSQLServer, Enums.eDBMS.ePostGreSQL
             Case Else
                 Return False
         End Select
@@ -1305,7 +1305,7 @@ Public Class clsApplication_Database
 
         Select Case DBMS
 
-            Case Enums.eDBMS.SQLServer
+            Case Enums.eDBMS.eSQLServer
                 ' BACKUP DATABASE runs on the server, so BackupFilePath is resolved on the server
                 ' machine. The File.Exists check below only sees the file when that path is also
                 ' reachable from this client. The database name has ']' doubled, and the path has
@@ -1320,7 +1320,7 @@ Public Class clsApplication_Database
                     Backup = True
                 End If
 
-            Case Enums.eDBMS.PostgreSQL
+            Case Enums.eDBMS.ePostGreSQL
                 ' When both user name and password are supplied, they are used as given, are not
                 ' loaded from the registry and are not saved afterwards.
                 If Not Username.Trim = "" AndAlso Not Password.Trim = "" Then

@@ -329,9 +329,9 @@ Public Class clsApplication_GeographicItems
 			' The rows are not sorted here. ID_Sort gives the order 1 to 4 for the known groups
 			' and 100 for all others.
 			Select Case item.ID_GeographicItemGroup
-				Case clsEnums.eGeographicItemGroup.LandkreisID
+				Case clsEnums.eGeographicItemGroup.Kreis
 					SortID = 1
-				Case clsEnums.eGeographicItemGroup.GemeindeSchlussel
+				Case clsEnums.eGeographicItemGroup.Gemeinde
 					SortID = 2
 				Case clsEnums.eGeographicItemGroup.OrtsNetzKennzahl
 					SortID = 3

@@ -76,7 +76,7 @@ Public Class clsApplication_Parameters
         ' Only an MS SQL Server instance whose name contains \MultiBaseCS, in any case, gets a
         ' built-in map connection; otherwise the default stays "".
         Select Case _App.Database.DBMS
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSSQLServer
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                 If _App.Database.Instance.ToUpper.Contains("\MultiBaseCS".ToUpper) Then
                     ConnectionStringWebTileServer.DefaultValue = "Password=<password>;Persist Security Info=True;User ID=MultiBaseCS_HomeUser;Initial Catalog=MultiBaseCS_MapData;Data Source=localHost\MultiBaseCS"
                 End If

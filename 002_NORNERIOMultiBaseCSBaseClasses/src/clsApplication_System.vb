@@ -30,7 +30,7 @@ Public Class clsApplication_System
     Public Event Bundesland_Changed()
 #End Region
 #Region " Properties und Funktionen "
-    Private _Bundesland As eBundeslaender = eBundeslaender.DE
+    Private _Bundesland As eBundeslaender = eBundeslaender.Deutschland
     ' ############################################################################
     '      Schlüssel
     ' ############################################################################
@@ -89,7 +89,7 @@ Public Class clsApplication_System
         Get
             ' Created lazily once per instance and not persisted by this class. A new instance
             ' produces a different value.
-            If clsGlobalFunctions.GUID_Empty(_GUID_User_Files) Then _GUID_User_Files = clsGlobalFunctions.FormatGUID_Std(Guid.NewGuid.ToString)
+            If Standard.Components.clsGlobalFunctions.GUID_Empty(_GUID_User_Files) Then _GUID_User_Files = Standard.Components.clsGlobalFunctions.FormatGUID_Std(Guid.NewGuid.ToString)
             Return _GUID_User_Files
         End Get
     End Property
@@ -439,7 +439,7 @@ Public Class clsApplication_System
                     Try
                         ' The enum's numeric value is the row key in tblUserRefList. Renumbering
                         ' URLsBrowserPage members would select different rows.
-                        Result = CStr(clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection,
+                        Result = CStr(Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection,
                                                                    "ItemValue",
                                                                    "tblUserRefList",
                                                                    "ID_URef = " & CInt(URef).ToString(),
@@ -461,7 +461,7 @@ Public Class clsApplication_System
         Get
             ' A zero value, which the setter can store, is reported as DE. Callers never see 0
             ' from this getter.
-            If _Bundesland = 0 Then Return eBundeslaender.DE Else Return _Bundesland
+            If _Bundesland = 0 Then Return eBundeslaender.Deutschland Else Return _Bundesland
         End Get
         Set(value As eBundeslaender)
             ' Compares against the raw field, so the event fires only when the stored value
@@ -532,15 +532,15 @@ Public Class clsApplication_System
         If Result = "" Then
             ' Result is still empty at this point; each later block runs only while no existing
             ' folder has been found.
-            Result = _Reg.GetSetting(clsRegistry.eRegistryType.HKLM, "SOFTWARE\melrevik GmbH\UpdateManager\MultiBaseCS 4 Professional", "Path", "")
+            Result = _Reg.GetSetting(clsRegistry.eRegistryType.HKEY_LOCAL_MACHINE, "SOFTWARE\melrevik GmbH\UpdateManager\MultiBaseCS 4 Professional", "Path", "")
             If Not Directory.Exists(Result) Then Result = ""
         End If
         If Result = "" Then
-            Result = _Reg.GetSetting(clsRegistry.eRegistryType.HKLM, "SOFTWARE\melrevik GmbH\UpdateManager\MultiBaseCS 4 Server", "Path", "")
+            Result = _Reg.GetSetting(clsRegistry.eRegistryType.HKEY_LOCAL_MACHINE, "SOFTWARE\melrevik GmbH\UpdateManager\MultiBaseCS 4 Server", "Path", "")
             If Not Directory.Exists(Result) Then Result = ""
         End If
         If Result = "" Then
-            Result = _Reg.GetSetting(clsRegistry.eRegistryType.HKLM, "SOFTWARE\melrevik GmbH\UpdateManager\MultiBaseCS 4 Home", "Path", "")
+            Result = _Reg.GetSetting(clsRegistry.eRegistryType.HKEY_LOCAL_MACHINE, "SOFTWARE\melrevik GmbH\UpdateManager\MultiBaseCS 4 Home", "Path", "")
             If Not Directory.Exists(Result) Then Result = ""
         End If
         If Result = "" Then

@@ -122,6 +122,7 @@ Public Class clsApplication_Version
 	Public Property Version_Major() As Integer = 0
 	Public Property Version_Minor() As Integer = 0
 	Public Property Version_Build() As Integer = 0
+	Public Property Version_Revision() As Integer = 0
 
 	Public Property Entwicklung() As Boolean = False
 	Public Property IsLimitReached() As Boolean = False

@@ -438,7 +438,7 @@ Public Class clsArt
         Get
             If SubSystem.Trim = "" Then Return ""
             Select Case _App.Database.DBMS
-                Case Enums.eDBMS.IBMDB2, Enums.eDBMS.Oracle
+                Case Enums.eDBMS.IBMDB2, Enums.eDBMS.eOracle
                     Return NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Art_SubSystem", "tblArtenIDMapping", "ID_Art=" & _ID_Art & " AND UPPER(SubSystem) LIKE UPPER('" & SubSystem.Replace("'", "''") & "')", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString
                 Case Else
                     Return NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Art_SubSystem", "tblArtenIDMapping", "ID_Art=" & _ID_Art & " AND SubSystem LIKE '" & SubSystem.Replace("'", "''") & "'", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString
@@ -673,39 +673,39 @@ Public Class clsArt
     Public ReadOnly Property RoteListe(ByVal Bundesland As Enums.eBundeslaender) As String
         Get
             Select Case Bundesland
-                Case Enums.eBundeslaender.RLBadenWürttemberg
+                Case Enums.eBundeslaender.Baden_Wuerttemberg
                     Return RL20001
-                Case Enums.eBundeslaender.RLBayern
+                Case Enums.eBundeslaender.Bayern
                     Return RL20002
-                Case Enums.eBundeslaender.RLBerlin
+                Case Enums.eBundeslaender.Berlin
                     Return RL20017
-                Case Enums.eBundeslaender.RLBrandenburgBerlin
+                Case Enums.eBundeslaender.Brandenburg
                     Return RL20003
-                Case Enums.eBundeslaender.RLBremen
+                Case Enums.eBundeslaender.Bremen
                     Return RL20004
-                Case Enums.eBundeslaender.RLNiedersachsenBremen
+                Case Enums.eBundeslaender.Deutschland
                     Return RL20016
-                Case Enums.eBundeslaender.RLHamburg
+                Case Enums.eBundeslaender.Hamburg
                     Return RL20005
-                Case Enums.eBundeslaender.RLHessen
+                Case Enums.eBundeslaender.Hessen
                     Return RL20006
-                Case Enums.eBundeslaender.RLMecklenburgVorpommern
+                Case Enums.eBundeslaender.Mecklenburg_Vorpommern
                     Return RL20007
-                Case Enums.eBundeslaender.RLNiedersachsen
+                Case Enums.eBundeslaender.Niedersachsen
                     Return RL20008
-                Case Enums.eBundeslaender.RLNordrheinWestfalen
+                Case Enums.eBundeslaender.Nordrhein_Westfalen
                     Return RL20009
-                Case Enums.eBundeslaender.RLRheinlandPfalz
+                Case Enums.eBundeslaender.Rheinland_Pfalz
                     Return RL20010
-                Case Enums.eBundeslaender.RLSaarland
+                Case Enums.eBundeslaender.Saarland
                     Return RL20011
-                Case Enums.eBundeslaender.RLSachsen
+                Case Enums.eBundeslaender.Sachsen
                     Return RL20012
-                Case Enums.eBundeslaender.RLSachsenAnhalt
+                Case Enums.eBundeslaender.Sachsen_Anhalt
                     Return RL20013
-                Case Enums.eBundeslaender.RLSchleswigHolstein
+                Case Enums.eBundeslaender.Schleswig_Holstein
                     Return RL20014
-                Case Enums.eBundeslaender.RLThüringen
+                Case Enums.eBundeslaender.Thüringen
                     Return RL20015
             End Select
             Return ""
@@ -717,39 +717,39 @@ Public Class clsArt
     Public ReadOnly Property Bundeslandzuordnung(ByVal Bundesland As Enums.eBundeslaender) As Boolean
         Get
             Select Case Bundesland
-                Case Enums.eBundeslaender.RLBadenWürttemberg
+                Case Enums.eBundeslaender.Baden_Wuerttemberg
                     Return BL20001
-                Case Enums.eBundeslaender.RLBayern
+                Case Enums.eBundeslaender.Bayern
                     Return BL20002
-                Case Enums.eBundeslaender.RLBerlin
+                Case Enums.eBundeslaender.Berlin
                     Return BL20017
-                Case Enums.eBundeslaender.RLBrandenburgBerlin
+                Case Enums.eBundeslaender.Brandenburg
                     Return BL20003
-                Case Enums.eBundeslaender.RLBremen
+                Case Enums.eBundeslaender.Bremen
                     Return BL20004
-                Case Enums.eBundeslaender.RLNiedersachsenBremen
+                Case Enums.eBundeslaender.Deutschland
                     Return BL20016
-                Case Enums.eBundeslaender.RLHamburg
+                Case Enums.eBundeslaender.Hamburg
                     Return BL20005
-                Case Enums.eBundeslaender.RLHessen
+                Case Enums.eBundeslaender.Hessen
                     Return BL20006
-                Case Enums.eBundeslaender.RLMecklenburgVorpommern
+                Case Enums.eBundeslaender.Mecklenburg_Vorpommern
                     Return BL20007
-                Case Enums.eBundeslaender.RLNiedersachsen
+                Case Enums.eBundeslaender.Niedersachsen
                     Return BL20008
-                Case Enums.eBundeslaender.RLNordrheinWestfalen
+                Case Enums.eBundeslaender.Nordrhein_Westfalen
                     Return BL20009
-                Case Enums.eBundeslaender.RLRheinlandPfalz
+                Case Enums.eBundeslaender.Rheinland_Pfalz
                     Return BL20010
-                Case Enums.eBundeslaender.RLSaarland
+                Case Enums.eBundeslaender.Saarland
                     Return BL20011
-                Case Enums.eBundeslaender.RLSachsen
+                Case Enums.eBundeslaender.Sachsen
                     Return BL20012
-                Case Enums.eBundeslaender.RLSachsenAnhalt
+                Case Enums.eBundeslaender.Sachsen_Anhalt
                     Return BL20013
-                Case Enums.eBundeslaender.RLSchleswigHolstein
+                Case Enums.eBundeslaender.Schleswig_Holstein
                     Return BL20014
-                Case Enums.eBundeslaender.RLThüringen
+                Case Enums.eBundeslaender.Thüringen
                     Return BL20015
             End Select
 
@@ -1222,7 +1222,7 @@ Public Class clsArt
         Select Case _App.Database.DBMS
             ' DB2 and Oracle compare case-insensitively through UPPER. Elsewhere LIKE is used as
             ' is, and case handling follows the database.
-            Case Enums.eDBMS.IBMDB2, Enums.eDBMS.Oracle
+            Case Enums.eDBMS.IBMDB2, Enums.eDBMS.eOracle
                 l_ID = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Art", "tblArtenIDMapping", "ID_SubSystem=" & ID_SubSystem & " AND UPPER(ID_Art_SubSystem) LIKE UPPER('" & ID_Art_SubSystem.Replace("'", "''") & "')", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0)
             Case Else
                 l_ID = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Art", "tblArtenIDMapping", "ID_SubSystem=" & ID_SubSystem & " AND ID_Art_SubSystem LIKE '" & ID_Art_SubSystem.Replace("'", "''") & "'", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0)
@@ -1256,7 +1256,7 @@ Public Class clsArt
         Dim l_ID As Integer
         'Zuordnung holen
         Select Case _App.Database.DBMS
-            Case Enums.eDBMS.IBMDB2, Enums.eDBMS.Oracle
+            Case Enums.eDBMS.IBMDB2, Enums.eDBMS.eOracle
                 l_ID = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Art", "tblArtenIDMapping", "UPPER(SubSystem) LIKE UPPER('" & SubSystem.Replace("'", "''") & "') AND UPPER(ID_Art_SubSystem) LIKE UPPER('" & ID_Art_SubSystem.Replace("'", "''") & "')", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0)
             Case Else
                 l_ID = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Art", "tblArtenIDMapping", "SubSystem LIKE '" & SubSystem.Replace("'", "''") & "' AND ID_Art_SubSystem LIKE '" & ID_Art_SubSystem.Replace("'", "''") & "'", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0)
@@ -1299,7 +1299,7 @@ Public Class clsArt
         If _App.Database.OLEDBConnection.State = ConnectionState.Closed Then _App.Database.OLEDBConnection.Open()
 
         'Suchen der Art
-        Dim l_eq As Boolean = (_App.Database.DBMS = Enums.eDBMS.IBMDB2 OrElse _App.Database.DBMS = Enums.eDBMS.Oracle)
+        Dim l_eq As Boolean = (_App.Database.DBMS = Enums.eDBMS.IBMDB2 OrElse _App.Database.DBMS = Enums.eDBMS.eOracle)
 
         ' On DB2 and Oracle both sides are upper-cased, which makes the comparison
         ' case-insensitive. Elsewhere plain = is used and case handling follows the database

@@ -56,9 +56,9 @@ Public Class clsArten
         Dim SQLString As New StringBuilder
         SQLString.Append("SELECT ")
         Select Case Application.Database.DBMS
-            Case Enums.eDBMS.Access, Enums.eDBMS.SQLServer
+            Case Enums.eDBMS.eAccess, Enums.eDBMS.eSQLServer
                 SQLString.Append("TOP " & MaxSearchTableRows & " ")
-            Case Enums.eDBMS.SQLServerCE
+            Case Enums.eDBMS.eSQLServerCompact
                 SQLString.Append("TOP (" & MaxSearchTableRows & ") ")
         End Select
 
@@ -91,7 +91,7 @@ Public Class clsArten
             Else
                 SearchText = SearchText.Replace("'", "''")
                 Select Case Application.Database.DBMS
-                    Case Enums.eDBMS.Oracle, Enums.eDBMS.PostGreSQL
+                    Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
                         SQLString.Append("UPPER(tblArten.Art_Deutsch) LIKE UPPER('%" & SearchText & "%') OR ")
                         SQLString.Append("UPPER(tblArten.Art_Subgenus) LIKE UPPER('%" & SearchText & "%') OR ")
                         SQLString.Append("UPPER(tblArten.Autor) LIKE UPPER('%" & SearchText & "%') OR ")
@@ -136,9 +136,9 @@ Public Class clsArten
             SQLString.Append(")")
         End If
         Select Case Application.Database.DBMS
-            Case Enums.eDBMS.Oracle
+            Case Enums.eDBMS.eOracle
                 SQLString.Append("AND ROWNUM < " & (MaxSearchTableRows + 1))
-            Case Enums.eDBMS.PostGreSQL
+            Case Enums.eDBMS.ePostGreSQL
                 SQLString.Append("LIMIT " & MaxSearchTableRows)
         End Select
 

@@ -199,18 +199,18 @@ Public Class clsAtlas
 
 	Public ReadOnly Property GUID_Replace() As String
 		Get
-			Return clsGlobalFunctions.FormatGUID_Std(Me._GUID_Replace)
+			Return Standard.Components.clsGlobalFunctions.FormatGUID_Std(Me._GUID_Replace)
 		End Get
 	End Property
 
 	Public Property GUID_Import() As String
 		Get
-			Return clsGlobalFunctions.FormatGUID_Std(Me._GUID_Import)
+			Return Standard.Components.clsGlobalFunctions.FormatGUID_Std(Me._GUID_Import)
 		End Get
 		Set(ByVal value As String)
 			' An empty Guid is stored as blank, so both count as no import reference.
 			If GUID_Equal(value, System.Guid.Empty.ToString()) Then value = ""
-			If clsGlobalFunctions.GUID_Equal(Me._GUID_Import, value) Then Exit Property
+			If Standard.Components.clsGlobalFunctions.GUID_Equal(Me._GUID_Import, value) Then Exit Property
 			Me._GUID_Import = value
 			Me._HasChanges = True
 		End Set
@@ -285,13 +285,13 @@ Public Class clsAtlas
 
 	Public Property GUID_Atlas() As String
 		Get
-			Return clsGlobalFunctions.FormatGUID_Std(Me._GUID_Atlas)
+			Return Standard.Components.clsGlobalFunctions.FormatGUID_Std(Me._GUID_Atlas)
 		End Get
 		Set(ByVal value As String)
 			' Resetting the ID makes the GUID decide the load. Unsaved edits are discarded. If
 			' no row has this GUID, the fields are cleared but the GUID is kept, and a later
 			' Store inserts under it.
-			Me._GUID_Atlas = clsGlobalFunctions.FormatGUID_Std(value)
+			Me._GUID_Atlas = Standard.Components.clsGlobalFunctions.FormatGUID_Std(value)
 			Me._ID_Atlas = 0
 			Me.ReadFromDatabase()
 		End Set
@@ -353,7 +353,7 @@ Public Class clsAtlas
 
 	Public Sub New(Application As clsApplication, ByVal GUID_Atlas As String)
 		Me.Application = Application
-		Me._GUID_Atlas = clsGlobalFunctions.FormatGUID_Std(GUID_Atlas)
+		Me._GUID_Atlas = Standard.Components.clsGlobalFunctions.FormatGUID_Std(GUID_Atlas)
 		Me._ID_Atlas = 0
 		Me.ReadFromDatabase()
 	End Sub
@@ -374,12 +374,12 @@ Public Class clsAtlas
 		Me.ClearData()
 		Me._GUID_Atlas = ""
 		Select Case Me.Application.Database.DBMS
-			Case eDBMS.Oracle, eDBMS.PostgreSQL
+			Case eDBMS.eOracle, eDBMS.ePostGreSQL
 				' UPPER on both sides makes the match case-insensitive on Oracle and
 				' PostgreSQL, which compare text case-sensitively by default.
-				Me._ID_Atlas = clsGlobalFunctions.NZ(Me.Application.NetObjects.Access.DLookup(Me.Application.Database.OLEDBConnection, "ID_Atlas", "tblAtlas", "RTRIM(LTRIM(UPPER(Atlas))) LIKE UPPER(" & clsGlobalFunctions.FormatValue(Atlas, True, True, "", Me.Application.Database.DBMS, False, False, False) & ")", Me.Application.Database.CommandTimeOut, Me.Application.Database.OLEDBTransaction, True), 0)
+				Me._ID_Atlas = Standard.Components.clsGlobalFunctions.NZ(Me.Application.NetObjects.Access.DLookup(Me.Application.Database.OLEDBConnection, "ID_Atlas", "tblAtlas", "RTRIM(LTRIM(UPPER(Atlas))) LIKE UPPER(" & Standard.Components.clsGlobalFunctions.FormatValue(Atlas, True, True, "", Me.Application.Database.DBMS, False, False, False) & ")", Me.Application.Database.CommandTimeOut, Me.Application.Database.OLEDBTransaction, True), 0)
 			Case Else
-				Me._ID_Atlas = clsGlobalFunctions.NZ(Me.Application.NetObjects.Access.DLookup(Me.Application.Database.OLEDBConnection, "ID_Atlas", "tblAtlas", "RTRIM(LTRIM(Atlas)) LIKE " & clsGlobalFunctions.FormatValue(Atlas, True, True, "", Me.Application.Database.DBMS, False, False, False), Me.Application.Database.CommandTimeOut, Me.Application.Database.OLEDBTransaction, True), 0)
+				Me._ID_Atlas = Standard.Components.clsGlobalFunctions.NZ(Me.Application.NetObjects.Access.DLookup(Me.Application.Database.OLEDBConnection, "ID_Atlas", "tblAtlas", "RTRIM(LTRIM(Atlas)) LIKE " & Standard.Components.clsGlobalFunctions.FormatValue(Atlas, True, True, "", Me.Application.Database.DBMS, False, False, False), Me.Application.Database.CommandTimeOut, Me.Application.Database.OLEDBTransaction, True), 0)
 		End Select
 		If Me._ID_Atlas = 0 Then
 			' Going through the setters sets HasChanges, so Store will insert the record.
@@ -408,7 +408,7 @@ Public Class clsAtlas
 		Dim _Kontakt As Integer
 
 		If Me._GUID_Atlas <> "" Then
-			_Kontakt = clsGlobalFunctions.NZ(Me.Application.NetObjects.Access.DLookup(Me.Application.Database.OLEDBConnection, "ID_Atlas", "tblAtlas", "GUID_Atlas=" & FormatGUID(Me._GUID_Atlas, Me.Application.Database.OLEDBConnection, ",", True), Me.Application.Database.CommandTimeOut, Me.Application.Database.OLEDBTransaction, True), 0)
+			_Kontakt = Standard.Components.clsGlobalFunctions.NZ(Me.Application.NetObjects.Access.DLookup(Me.Application.Database.OLEDBConnection, "ID_Atlas", "tblAtlas", "GUID_Atlas=" & FormatGUID(Me._GUID_Atlas, Me.Application.Database.OLEDBConnection, ",", True), Me.Application.Database.CommandTimeOut, Me.Application.Database.OLEDBTransaction, True), 0)
 			' Unknown GUID and no ID: the record stays empty but keeps its GUID.
 			If _Kontakt = 0 And Me._ID_Atlas = 0 Then
 				Me.ClearData()
@@ -424,9 +424,9 @@ Public Class clsAtlas
 		If ds.Tables(0).Rows.Count = 0 Then Me.ClearData() : Exit Sub
 
 		With ds.Tables(0).Rows(0)
-			Me._GUID_Atlas = clsGlobalFunctions.FormatGUID_Std(NZ(.Item("GUID_Atlas").ToString, ""))
-			Me._GUID_Replace = clsGlobalFunctions.FormatGUID_Std(NZ(.Item("GUID_Replace").ToString, ""))
-			Me._GUID_Import = clsGlobalFunctions.FormatGUID_Std(NZ(.Item("GUID_Import").ToString, ""))
+			Me._GUID_Atlas = Standard.Components.clsGlobalFunctions.FormatGUID_Std(NZ(.Item("GUID_Atlas").ToString, ""))
+			Me._GUID_Replace = Standard.Components.clsGlobalFunctions.FormatGUID_Std(NZ(.Item("GUID_Replace").ToString, ""))
+			Me._GUID_Import = Standard.Components.clsGlobalFunctions.FormatGUID_Std(NZ(.Item("GUID_Import").ToString, ""))
 			Me._ID_Atlas = NZ(.Item("ID_Atlas"), 0)
 			Me._ID_Owner = NZ(.Item("ID_Owner"), 0)
 			Me._Atlas = NZ(.Item("Atlas"), "")
@@ -439,7 +439,7 @@ Public Class clsAtlas
 			Me._Methodik = NZ(.Item("Methodik"), "")
 			' Invalid characters are removed on load, and the cleaned text is not counted as a
 			' change.
-			Me._Bemerkung = clsGlobalFunctions.RemoveInvalidChars(NZ(.Item("Bemerkung"), ""))
+			Me._Bemerkung = Standard.Components.clsGlobalFunctions.RemoveInvalidChars(NZ(.Item("Bemerkung"), ""))
 			Me._Flag = NZ(.Item("Flag"), False)
 			Me._Flag_Deleted = NZ(.Item("Flag_Deleted"), False)
 			Me._Flag_Visible = NZ(.Item("Flag_Visible"), True)
@@ -450,7 +450,7 @@ Public Class clsAtlas
 			' dd.MM.yyyy HH:mm:ss. Missing create and change dates are shown as now, while
 			' missing service dates stay Date.MinValue.
 			If Me._Date_Create.ToString() = "01.01.0001 00:00:00" Then Me._Date_Create = Now
-			If ds.Tables(0).Columns.Contains("Date_Insert") Then Me._Date_Insert = clsGlobalFunctions.DBValueToNullableDate(ds.Tables(0).Rows(0).Item("Date_Insert"), False)
+			If ds.Tables(0).Columns.Contains("Date_Insert") Then Me._Date_Insert = Standard.Components.clsGlobalFunctions.DBValueToNullableDate(ds.Tables(0).Rows(0).Item("Date_Insert"), False)
 			Me._Date_Changed = NZ(ds.Tables(0).Rows(0).Item("Date_Changed"), Nothing)
 			If Me._Date_Changed.ToString() = "01.01.0001 00:00:00" Then Me._Date_Changed = Now
 			Me._Date_Service_Upload = NZ(ds.Tables(0).Rows(0).Item("Date_Service_Upload"), Nothing)
@@ -486,8 +486,8 @@ Public Class clsAtlas
 	''' </summary>
 	Public ReadOnly Property HasLockedChilds As Boolean
 		Get
-			If Me.Application.NetObjects.Access.DCount(Me.Application.Database.OLEDBConnection, "*", "tblLockStatus", "ID_Locktype > 0 AND (Flag_Deleted = 0 OR Flag_Deleted IS NULL) AND GUID_Item IN (SELECT GUID_Daten FROM tblDaten WHERE GUID_Atlas=" & clsGlobalFunctions.FormatGUID(Me._GUID_Atlas, Me.Application.Database.OLEDBConnection, ",", True) & ")", Me.Application.Database.CommandTimeOut, Me.Application.Database.OLEDBTransaction, True) > 0 Then Return True
-			If Me.Application.NetObjects.Access.DCount(Me.Application.Database.OLEDBConnection, "*", "tblLockStatus", "ID_Locktype > 0 AND (Flag_Deleted = 0 OR Flag_Deleted IS NULL) AND GUID_Item IN (SELECT GUID_Daten FROM tblTrash WHERE GUID_Atlas=" & clsGlobalFunctions.FormatGUID(Me._GUID_Atlas, Me.Application.Database.OLEDBConnection, ",", True) & ")", Me.Application.Database.CommandTimeOut, Me.Application.Database.OLEDBTransaction, True) > 0 Then Return True
+			If Me.Application.NetObjects.Access.DCount(Me.Application.Database.OLEDBConnection, "*", "tblLockStatus", "ID_Locktype > 0 AND (Flag_Deleted = 0 OR Flag_Deleted IS NULL) AND GUID_Item IN (SELECT GUID_Daten FROM tblDaten WHERE GUID_Atlas=" & Standard.Components.clsGlobalFunctions.FormatGUID(Me._GUID_Atlas, Me.Application.Database.OLEDBConnection, ",", True) & ")", Me.Application.Database.CommandTimeOut, Me.Application.Database.OLEDBTransaction, True) > 0 Then Return True
+			If Me.Application.NetObjects.Access.DCount(Me.Application.Database.OLEDBConnection, "*", "tblLockStatus", "ID_Locktype > 0 AND (Flag_Deleted = 0 OR Flag_Deleted IS NULL) AND GUID_Item IN (SELECT GUID_Daten FROM tblTrash WHERE GUID_Atlas=" & Standard.Components.clsGlobalFunctions.FormatGUID(Me._GUID_Atlas, Me.Application.Database.OLEDBConnection, ",", True) & ")", Me.Application.Database.CommandTimeOut, Me.Application.Database.OLEDBTransaction, True) > 0 Then Return True
 			Return False
 		End Get
 	End Property
@@ -544,26 +544,26 @@ Public Class clsAtlas
 		If b = True Then
 			' A GUID not yet in tblAtlas means a new record, and any non-deleted row with the
 			' same trimmed name is a conflict. Rows flagged as deleted never block a name.
-			If Me.Application.NetObjects.Access.DCount(Me.Application.Database.OLEDBConnection, "ID_Atlas", "tblAtlas", "GUID_Atlas=" & clsGlobalFunctions.FormatGUID(Me._GUID_Atlas, Me.Application.Database.OLEDBConnection, ",", True), Me.Application.Database.CommandTimeOut, Me.Application.Database.OLEDBTransaction, True) = 0 Then
+			If Me.Application.NetObjects.Access.DCount(Me.Application.Database.OLEDBConnection, "ID_Atlas", "tblAtlas", "GUID_Atlas=" & Standard.Components.clsGlobalFunctions.FormatGUID(Me._GUID_Atlas, Me.Application.Database.OLEDBConnection, ",", True), Me.Application.Database.CommandTimeOut, Me.Application.Database.OLEDBTransaction, True) = 0 Then
 				Select Case Me.Application.Database.DBMS
-					Case eDBMS.Oracle, eDBMS.PostgreSQL
-						If Me.Application.NetObjects.Access.DCount(Me.Application.Database.OLEDBConnection, "ID_Atlas", "tblAtlas", "RTRIM(LTRIM(UPPER(Atlas)))=UPPER(" & clsGlobalFunctions.FormatValue(Me._Atlas.Trim, True, True, "", Me.Application.Database.DBMS, False, False, False) & ") AND NOT Flag_Deleted=1", Me.Application.Database.CommandTimeOut, Me.Application.Database.OLEDBTransaction, True) > 0 Then b = False : Me.LastCanStoreErrors.Add("Der angegebene Atlasname ist bereits vorhanden.")
+					Case eDBMS.eOracle, eDBMS.ePostGreSQL
+						If Me.Application.NetObjects.Access.DCount(Me.Application.Database.OLEDBConnection, "ID_Atlas", "tblAtlas", "RTRIM(LTRIM(UPPER(Atlas)))=UPPER(" & Standard.Components.clsGlobalFunctions.FormatValue(Me._Atlas.Trim, True, True, "", Me.Application.Database.DBMS, False, False, False) & ") AND NOT Flag_Deleted=1", Me.Application.Database.CommandTimeOut, Me.Application.Database.OLEDBTransaction, True) > 0 Then b = False : Me.LastCanStoreErrors.Add("Der angegebene Atlasname ist bereits vorhanden.")
 					Case Else
-						If Me.Application.NetObjects.Access.DCount(Me.Application.Database.OLEDBConnection, "ID_Atlas", "tblAtlas", "RTRIM(LTRIM(Atlas))=" & clsGlobalFunctions.FormatValue(Me._Atlas.Trim, True, True, "", Me.Application.Database.DBMS, False, False, False) & " AND NOT Flag_Deleted=1", Me.Application.Database.CommandTimeOut, Me.Application.Database.OLEDBTransaction, True) > 0 Then b = False : Me.LastCanStoreErrors.Add("Der angegebene Atlasname ist bereits vorhanden.")
+						If Me.Application.NetObjects.Access.DCount(Me.Application.Database.OLEDBConnection, "ID_Atlas", "tblAtlas", "RTRIM(LTRIM(Atlas))=" & Standard.Components.clsGlobalFunctions.FormatValue(Me._Atlas.Trim, True, True, "", Me.Application.Database.DBMS, False, False, False) & " AND NOT Flag_Deleted=1", Me.Application.Database.CommandTimeOut, Me.Application.Database.OLEDBTransaction, True) > 0 Then b = False : Me.LastCanStoreErrors.Add("Der angegebene Atlasname ist bereits vorhanden.")
 				End Select
 			Else
 				' CanDeleteText is reused here to hold the name currently stored for this
 				' GUID.
-				CanDeleteText = clsGlobalFunctions.NZ(Me.Application.NetObjects.Access.DLookup(Me.Application.Database.OLEDBConnection, "Atlas", "tblAtlas", "GUID_Atlas=" & clsGlobalFunctions.FormatGUID(Me._GUID_Atlas, Me.Application.Database.OLEDBConnection, ",", True), Me.Application.Database.CommandTimeOut, Me.Application.Database.OLEDBTransaction, True), "").ToString.Trim
+				CanDeleteText = Standard.Components.clsGlobalFunctions.NZ(Me.Application.NetObjects.Access.DLookup(Me.Application.Database.OLEDBConnection, "Atlas", "tblAtlas", "GUID_Atlas=" & Standard.Components.clsGlobalFunctions.FormatGUID(Me._GUID_Atlas, Me.Application.Database.OLEDBConnection, ",", True), Me.Application.Database.CommandTimeOut, Me.Application.Database.OLEDBTransaction, True), "").ToString.Trim
 				' Only a changed name is checked, so re-saving an unchanged name does not
 				' collide with its own row. The comparison ignores case: renaming "Atlas A" to
 				' "atlas a" skips the uniqueness check.
 				If CanDeleteText.Trim.ToLower <> Me._Atlas.Trim.ToLower Then
 					Select Case Me.Application.Database.DBMS
-						Case eDBMS.Oracle, eDBMS.PostgreSQL
-							If Me.Application.NetObjects.Access.DCount(Me.Application.Database.OLEDBConnection, "ID_Atlas", "tblAtlas", "RTRIM(LTRIM(UPPER(Atlas)))=UPPER(" & clsGlobalFunctions.FormatValue(Me._Atlas.Trim, True, True, "", Me.Application.Database.DBMS, False, False, False) & ") AND NOT Flag_Deleted=1", Me.Application.Database.CommandTimeOut, Me.Application.Database.OLEDBTransaction, True) > 0 Then b = False : Me.LastCanStoreErrors.Add("Der angegebene Atlasname ist bereits vorhanden.")
+						Case eDBMS.eOracle, eDBMS.ePostGreSQL
+							If Me.Application.NetObjects.Access.DCount(Me.Application.Database.OLEDBConnection, "ID_Atlas", "tblAtlas", "RTRIM(LTRIM(UPPER(Atlas)))=UPPER(" & Standard.Components.clsGlobalFunctions.FormatValue(Me._Atlas.Trim, True, True, "", Me.Application.Database.DBMS, False, False, False) & ") AND NOT Flag_Deleted=1", Me.Application.Database.CommandTimeOut, Me.Application.Database.OLEDBTransaction, True) > 0 Then b = False : Me.LastCanStoreErrors.Add("Der angegebene Atlasname ist bereits vorhanden.")
 						Case Else
-							If Me.Application.NetObjects.Access.DCount(Me.Application.Database.OLEDBConnection, "ID_Atlas", "tblAtlas", "RTRIM(LTRIM(Atlas))=" & clsGlobalFunctions.FormatValue(Me._Atlas.Trim, True, True, "", Me.Application.Database.DBMS, False, False, False) & " AND NOT Flag_Deleted=1", Me.Application.Database.CommandTimeOut, Me.Application.Database.OLEDBTransaction, True) > 0 Then b = False : Me.LastCanStoreErrors.Add("Der angegebene Atlasname ist bereits vorhanden.")
+							If Me.Application.NetObjects.Access.DCount(Me.Application.Database.OLEDBConnection, "ID_Atlas", "tblAtlas", "RTRIM(LTRIM(Atlas))=" & Standard.Components.clsGlobalFunctions.FormatValue(Me._Atlas.Trim, True, True, "", Me.Application.Database.DBMS, False, False, False) & " AND NOT Flag_Deleted=1", Me.Application.Database.CommandTimeOut, Me.Application.Database.OLEDBTransaction, True) > 0 Then b = False : Me.LastCanStoreErrors.Add("Der angegebene Atlasname ist bereits vorhanden.")
 					End Select
 				End If
 			End If
@@ -600,11 +600,11 @@ Public Class clsAtlas
 		' the name is blank or now clashes.
 		If Not Me.CanStore(ExcludeCheckIDOwner) And Not Me._Flag_Deleted Then Return False
 
-		_Date_Changed = clsGlobalFunctions.FormatDate(Now, Me.Application.Database.OLEDBConnection, False)
+		_Date_Changed = Standard.Components.clsGlobalFunctions.FormatDate(Now, Me.Application.Database.OLEDBConnection, False)
 		_Bemerkung = Me._Bemerkung.Trim
 
 		Select Case Me.Application.Database.DBMS
-			Case eDBMS.Oracle
+			Case eDBMS.eOracle
 				Me.Application.NetObjects.Functions.OracleUpdateCLOB_DoWork(Me.Application.Database.OLEDBConnection, Me.Application.Database.CommandTimeOut, Me.Application.Database.OLEDBTransaction)
 				' On Oracle a text over 4000 characters is queued for a separate CLOB update,
 				' and only the first 4000 go into the statement. Example: with 5000
@@ -629,13 +629,13 @@ Public Class clsAtlas
 			SQL.Append("Erscheinungsjahr,Methodik,Autor,ExternalKey,")
 			SQL.Append("Flag_Service,Date_Create,Date_Insert,Date_Changed")
 			SQL.Append(") VALUES (")
-			SQL.Append(clsGlobalFunctions.FormatGUID(Me._GUID_Atlas, Me.Application.Database.OLEDBConnection, ",", True) & "," & clsGlobalFunctions.FormatGUID(Me._GUID_Replace, Me.Application.Database.OLEDBConnection, ",", True) & "," & clsGlobalFunctions.FormatGUID(Me._GUID_Import, Me.Application.Database.OLEDBConnection, ",", True) & "," & Me._ID_Atlas & "," & clsGlobalFunctions.FormatValue(Me._Atlas, True, True, "", eDBMS.Access, False, False, False) & "," & clsGlobalFunctions.FormatValue(_Bemerkung, True, True, "", eDBMS.Access, False, False, False) & "," & clsGlobalFunctions.FormatValue(Me._RefID, False, True, "0", eDBMS.Access, False, False, False) & "," & clsGlobalFunctions.FormatValue(Me._ID_Owner, False, True, "0", eDBMS.Access, False, False, False) & "," & clsGlobalFunctions.FormatBoolean(Me._Flag, Me.Application.Database.OLEDBConnection) & ",")
-			SQL.Append(clsGlobalFunctions.FormatBoolean(Me._Flag_Deleted, Me.Application.Database.OLEDBConnection) & "," & clsGlobalFunctions.FormatValue(Me._NewID, False, True, "0", eDBMS.Access, False, False, False) & "," & clsGlobalFunctions.FormatBoolean(Me._Flag_Visible, Me.Application.Database.OLEDBConnection) & ",")
-			SQL.Append(clsGlobalFunctions.FormatValue(Me._Zeitraum, True, True, "", eDBMS.Access, False, False, False) & "," & clsGlobalFunctions.FormatValue(Me._Herausgeber, True, True, "", eDBMS.Access, False, False, False) & "," & clsGlobalFunctions.FormatValue(Me._ISBN, True, True, "", eDBMS.Access, False, False, False) & ",")
-			SQL.Append(clsGlobalFunctions.FormatValue(Me._Erscheinungsjahr, True, True, "", eDBMS.Access, False, False, False) & "," & clsGlobalFunctions.FormatValue(Me._Methodik, True, True, "", eDBMS.Access, False, False, False) & "," & clsGlobalFunctions.FormatValue(Me._Autor, True, True, "", eDBMS.Access, False, False, False) & "," & clsGlobalFunctions.FormatValue(Me._ExternalKey, True, True, "", eDBMS.Access, False, False, False) & ",")
+			SQL.Append(Standard.Components.clsGlobalFunctions.FormatGUID(Me._GUID_Atlas, Me.Application.Database.OLEDBConnection, ",", True) & "," & Standard.Components.clsGlobalFunctions.FormatGUID(Me._GUID_Replace, Me.Application.Database.OLEDBConnection, ",", True) & "," & Standard.Components.clsGlobalFunctions.FormatGUID(Me._GUID_Import, Me.Application.Database.OLEDBConnection, ",", True) & "," & Me._ID_Atlas & "," & Standard.Components.clsGlobalFunctions.FormatValue(Me._Atlas, True, True, "", eDBMS.eAccess, False, False, False) & "," & Standard.Components.clsGlobalFunctions.FormatValue(_Bemerkung, True, True, "", eDBMS.eAccess, False, False, False) & "," & Standard.Components.clsGlobalFunctions.FormatValue(Me._RefID, False, True, "0", eDBMS.eAccess, False, False, False) & "," & Standard.Components.clsGlobalFunctions.FormatValue(Me._ID_Owner, False, True, "0", eDBMS.eAccess, False, False, False) & "," & Standard.Components.clsGlobalFunctions.FormatBoolean(Me._Flag, Me.Application.Database.OLEDBConnection) & ",")
+			SQL.Append(Standard.Components.clsGlobalFunctions.FormatBoolean(Me._Flag_Deleted, Me.Application.Database.OLEDBConnection) & "," & Standard.Components.clsGlobalFunctions.FormatValue(Me._NewID, False, True, "0", eDBMS.eAccess, False, False, False) & "," & Standard.Components.clsGlobalFunctions.FormatBoolean(Me._Flag_Visible, Me.Application.Database.OLEDBConnection) & ",")
+			SQL.Append(Standard.Components.clsGlobalFunctions.FormatValue(Me._Zeitraum, True, True, "", eDBMS.eAccess, False, False, False) & "," & Standard.Components.clsGlobalFunctions.FormatValue(Me._Herausgeber, True, True, "", eDBMS.eAccess, False, False, False) & "," & Standard.Components.clsGlobalFunctions.FormatValue(Me._ISBN, True, True, "", eDBMS.eAccess, False, False, False) & ",")
+			SQL.Append(Standard.Components.clsGlobalFunctions.FormatValue(Me._Erscheinungsjahr, True, True, "", eDBMS.eAccess, False, False, False) & "," & Standard.Components.clsGlobalFunctions.FormatValue(Me._Methodik, True, True, "", eDBMS.eAccess, False, False, False) & "," & Standard.Components.clsGlobalFunctions.FormatValue(Me._Autor, True, True, "", eDBMS.eAccess, False, False, False) & "," & Standard.Components.clsGlobalFunctions.FormatValue(Me._ExternalKey, True, True, "", eDBMS.eAccess, False, False, False) & ",")
 			' Date_Create, Date_Insert and Date_Changed all receive the same timestamp on
 			' insert.
-			SQL.Append(clsGlobalFunctions.FormatBoolean(Me._Flag_Service, Me.Application.Database.OLEDBConnection) & "," & _Date_Changed & "," & _Date_Changed & "," & _Date_Changed)
+			SQL.Append(Standard.Components.clsGlobalFunctions.FormatBoolean(Me._Flag_Service, Me.Application.Database.OLEDBConnection) & "," & _Date_Changed & "," & _Date_Changed & "," & _Date_Changed)
 			SQL.Append(")")
 
 			Me.Application.NetObjects.Query.InitQuery(SQL.ToString)
@@ -644,13 +644,13 @@ Public Class clsAtlas
 
 			' The UPDATE is keyed by GUID and leaves Date_Create and Date_Insert untouched.
 			SQL.Append("UPDATE tblAtlas SET ")
-			SQL.Append("GUID_Replace=" & clsGlobalFunctions.FormatGUID(Me._GUID_Replace, Me.Application.Database.OLEDBConnection, ",", True) & ",GUID_Import=" & clsGlobalFunctions.FormatGUID(Me._GUID_Import, Me.Application.Database.OLEDBConnection, ",", True) & ",ID_Atlas=" & Me._ID_Atlas & ",Atlas=" & clsGlobalFunctions.FormatValue(Me._Atlas, True, True, "", eDBMS.Access, False, False, False) & ",")
-			SQL.Append("Bemerkung=" & clsGlobalFunctions.FormatValue(_Bemerkung, True, True, "", eDBMS.Access, False, False, False) & ",RefID=" & clsGlobalFunctions.FormatValue(Me._RefID, False, True, "0", eDBMS.Access, False, False, False) & ",ID_Owner=" & clsGlobalFunctions.FormatValue(Me._ID_Owner, False, True, "0", eDBMS.Access, False, False, False) & ",Flag=" & clsGlobalFunctions.FormatBoolean(Me._Flag, Me.Application.Database.OLEDBConnection) & ",")
-			SQL.Append("Flag_Deleted=" & clsGlobalFunctions.FormatBoolean(Me._Flag_Deleted, Me.Application.Database.OLEDBConnection) & ",NewID=" & clsGlobalFunctions.FormatValue(Me._NewID, False, True, "0", eDBMS.Access, False, False, False) & ",Flag_Visible=" & clsGlobalFunctions.FormatBoolean(Me._Flag_Visible, Me.Application.Database.OLEDBConnection) & ",")
-			SQL.Append("Zeitraum=" & clsGlobalFunctions.FormatValue(Me._Zeitraum, True, True, "", eDBMS.Access, False, False, False) & ",Herausgeber=" & clsGlobalFunctions.FormatValue(Me._Herausgeber, True, True, "", eDBMS.Access, False, False, False) & ",ISBN=" & clsGlobalFunctions.FormatValue(Me._ISBN, True, True, "", eDBMS.Access, False, False, False) & ",")
-			SQL.Append("Erscheinungsjahr=" & clsGlobalFunctions.FormatValue(Me._Erscheinungsjahr, True, True, "", eDBMS.Access, False, False, False) & ",Methodik=" & clsGlobalFunctions.FormatValue(Me._Methodik, True, True, "", eDBMS.Access, False, False, False) & ",Autor=" & clsGlobalFunctions.FormatValue(Me._Autor, True, True, "", eDBMS.Access, False, False, False) & ",ExternalKey=" & clsGlobalFunctions.FormatValue(Me._ExternalKey, True, True, "", eDBMS.Access, False, False, False) & ",")
-			SQL.Append("Flag_Service=" & clsGlobalFunctions.FormatBoolean(Me._Flag_Service, Me.Application.Database.OLEDBConnection) & ",Date_Changed=" & _Date_Changed)
-			SQL.Append(" WHERE GUID_Atlas=" & clsGlobalFunctions.FormatGUID(Me._GUID_Atlas, Me.Application.Database.OLEDBConnection, ",", True))
+			SQL.Append("GUID_Replace=" & Standard.Components.clsGlobalFunctions.FormatGUID(Me._GUID_Replace, Me.Application.Database.OLEDBConnection, ",", True) & ",GUID_Import=" & Standard.Components.clsGlobalFunctions.FormatGUID(Me._GUID_Import, Me.Application.Database.OLEDBConnection, ",", True) & ",ID_Atlas=" & Me._ID_Atlas & ",Atlas=" & Standard.Components.clsGlobalFunctions.FormatValue(Me._Atlas, True, True, "", eDBMS.eAccess, False, False, False) & ",")
+			SQL.Append("Bemerkung=" & Standard.Components.clsGlobalFunctions.FormatValue(_Bemerkung, True, True, "", eDBMS.eAccess, False, False, False) & ",RefID=" & Standard.Components.clsGlobalFunctions.FormatValue(Me._RefID, False, True, "0", eDBMS.eAccess, False, False, False) & ",ID_Owner=" & Standard.Components.clsGlobalFunctions.FormatValue(Me._ID_Owner, False, True, "0", eDBMS.eAccess, False, False, False) & ",Flag=" & Standard.Components.clsGlobalFunctions.FormatBoolean(Me._Flag, Me.Application.Database.OLEDBConnection) & ",")
+			SQL.Append("Flag_Deleted=" & Standard.Components.clsGlobalFunctions.FormatBoolean(Me._Flag_Deleted, Me.Application.Database.OLEDBConnection) & ",NewID=" & Standard.Components.clsGlobalFunctions.FormatValue(Me._NewID, False, True, "0", eDBMS.eAccess, False, False, False) & ",Flag_Visible=" & Standard.Components.clsGlobalFunctions.FormatBoolean(Me._Flag_Visible, Me.Application.Database.OLEDBConnection) & ",")
+			SQL.Append("Zeitraum=" & Standard.Components.clsGlobalFunctions.FormatValue(Me._Zeitraum, True, True, "", eDBMS.eAccess, False, False, False) & ",Herausgeber=" & Standard.Components.clsGlobalFunctions.FormatValue(Me._Herausgeber, True, True, "", eDBMS.eAccess, False, False, False) & ",ISBN=" & Standard.Components.clsGlobalFunctions.FormatValue(Me._ISBN, True, True, "", eDBMS.eAccess, False, False, False) & ",")
+			SQL.Append("Erscheinungsjahr=" & Standard.Components.clsGlobalFunctions.FormatValue(Me._Erscheinungsjahr, True, True, "", eDBMS.eAccess, False, False, False) & ",Methodik=" & Standard.Components.clsGlobalFunctions.FormatValue(Me._Methodik, True, True, "", eDBMS.eAccess, False, False, False) & ",Autor=" & Standard.Components.clsGlobalFunctions.FormatValue(Me._Autor, True, True, "", eDBMS.eAccess, False, False, False) & ",ExternalKey=" & Standard.Components.clsGlobalFunctions.FormatValue(Me._ExternalKey, True, True, "", eDBMS.eAccess, False, False, False) & ",")
+			SQL.Append("Flag_Service=" & Standard.Components.clsGlobalFunctions.FormatBoolean(Me._Flag_Service, Me.Application.Database.OLEDBConnection) & ",Date_Changed=" & _Date_Changed)
+			SQL.Append(" WHERE GUID_Atlas=" & Standard.Components.clsGlobalFunctions.FormatGUID(Me._GUID_Atlas, Me.Application.Database.OLEDBConnection, ",", True))
 
 			Me.Application.NetObjects.Query.InitQuery(SQL.ToString)
 
@@ -662,7 +662,7 @@ Public Class clsAtlas
 			Me._HasChanges = False
 
 			Select Case Me.Application.Database.DBMS
-				Case eDBMS.Oracle
+				Case eDBMS.eOracle
 					' The queued CLOB update runs only after the row was written, because an
 					' INSERT must exist before it can be updated.
 					Me.Application.NetObjects.Functions.OracleUpdateCLOB_DoWork(Me.Application.Database.OLEDBConnection, Me.Application.Database.CommandTimeOut, Me.Application.Database.OLEDBTransaction)
@@ -672,7 +672,7 @@ Public Class clsAtlas
 			Store = True
 		Else
 			Select Case Me.Application.Database.DBMS
-				Case eDBMS.Oracle
+				Case eDBMS.eOracle
 					' The queue is emptied on failure, so a pending CLOB update cannot be
 					' applied with a later, unrelated save.
 					Me.Application.NetObjects.Functions.OracleUpdateCLOB_Clear()

@@ -1001,7 +1001,7 @@ Public Class clsAufnahme
       mBemerkung = _Bemerkung.Trim
 
       Select Case Application.Database.DBMS
-         Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle11gOLEDB
+         Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
             Application.NetObjects.Functions.OracleUpdateCLOB_DoWork(Application.Database.OLEDBConnection, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction)
             ' A remark longer than 4000 characters is passed in full to OracleUpdateCLOB_Add,
             ' keyed by GUID, and only its first 4000 characters go into the statement. For
@@ -1155,7 +1155,7 @@ Public Class clsAufnahme
          ' StoreDataToBeobachtungen therefore does not leave the record marked as changed.
          _HasChanges = False
          Select Case Application.Database.DBMS
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle11gOLEDB
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
                ' This runs only after the main statement has changed at least one row, so the CLOB
                ' call registered above follows a successful insert or update.
                Application.NetObjects.Functions.OracleUpdateCLOB_DoWork(Application.Database.OLEDBConnection, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction)
@@ -1165,7 +1165,7 @@ Public Class clsAufnahme
          Return True
       Else
          Select Case Application.Database.DBMS
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle11gOLEDB
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
                ' On failure the registered CLOB call is dropped, so it does not carry over to the
                ' next Store.
                Application.NetObjects.Functions.OracleUpdateCLOB_Clear()

@@ -65,14 +65,14 @@ Public Class clsAufnahmeDetail
 
 	Public Property GUID_Aufnahme As String
 		Get
-			Return clsGlobalFunctions.FormatGUID_Std(_GUID_Aufnahme)
+			Return Standard.Components.clsGlobalFunctions.FormatGUID_Std(_GUID_Aufnahme)
 		End Get
 		Set(value As String)
 			' GUIDs are compared with GUID_Equal, so a value that differs only in format does not
 			' mark a change.
-			If Not clsGlobalFunctions.GUID_Equal(value, _GUID_Aufnahme) Then
+			If Not Standard.Components.clsGlobalFunctions.GUID_Equal(value, _GUID_Aufnahme) Then
 				_HasChanges = True
-				_GUID_Aufnahme = clsGlobalFunctions.FormatGUID_Std(value)
+				_GUID_Aufnahme = Standard.Components.clsGlobalFunctions.FormatGUID_Std(value)
 			End If
 		End Set
 	End Property
@@ -199,7 +199,7 @@ Public Class clsAufnahmeDetail
 						' On Access and Oracle OLE DB both sides are upper-cased so the match
 						' ignores case. Quotes are doubled for the SQL literal, e.g. O'Neil
 						' becomes 'O''Neil'.
-						Case eDBMS.MSAccess, eDBMS.OracleOLEDB : genid = CInt(NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "UPPER(ItemValue) LIKE UPPER('" & value.Trim.Replace("'", "''") & "')", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction), 0))
+						Case eDBMS.eAccess, eDBMS.eOracle : genid = CInt(NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "UPPER(ItemValue) LIKE UPPER('" & value.Trim.Replace("'", "''") & "')", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction), 0))
 						Case Else : genid = CInt(NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "ItemValue LIKE '" & value.Trim.Replace("'", "''") & "'", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction), 0))
 					End Select
 					' Text with no matching list item, or one that matches the current reference,
@@ -218,12 +218,12 @@ Public Class clsAufnahmeDetail
 	End Property
 	Public Property GUID_Detail As String
 		Get
-			Return clsGlobalFunctions.FormatGUID_Std(_GUID_Detail)
+			Return Standard.Components.clsGlobalFunctions.FormatGUID_Std(_GUID_Detail)
 		End Get
 		Set(value As String)
 			' Setting the GUID reloads the object. An unknown GUID finds no row, and
 			' ClearData(True) then empties all fields, including this GUID.
-			_GUID_Detail = clsGlobalFunctions.FormatGUID_Std(value.Trim)
+			_GUID_Detail = Standard.Components.clsGlobalFunctions.FormatGUID_Std(value.Trim)
 			Call ReadFromDatabase()
 		End Set
 	End Property
@@ -286,7 +286,7 @@ Public Class clsAufnahmeDetail
 	Public Sub New(Application As clsApplication, GUID_Detail As String)
 		Try
 			Me.Application = Application
-			_GUID_Detail = clsGlobalFunctions.FormatGUID_Std(GUID_Detail)
+			_GUID_Detail = Standard.Components.clsGlobalFunctions.FormatGUID_Std(GUID_Detail)
 			Call ReadFromDatabase()
 		Catch ex As Exception
 		End Try
@@ -300,13 +300,13 @@ Public Class clsAufnahmeDetail
 	Public Sub New(Application As clsApplication, GUID_Aufnahme As String, ID_Zusatzinfo As Integer)
 		Try
 			Me.Application = Application
-			_GUID_Aufnahme = clsGlobalFunctions.FormatGUID_Std(GUID_Aufnahme)
+			_GUID_Aufnahme = Standard.Components.clsGlobalFunctions.FormatGUID_Std(GUID_Aufnahme)
 			' Becomes an empty string when no row exists for this entry and field.
 			_GUID_Detail = NZ(Me.Application.NetObjects.Access.ExecuteScalar(Me.Application.Database.OLEDBConnection, "SELECT GUID_Detail AS GUID_Detail FROM tblAufnahmeDetails WHERE GUID_Aufnahme=" & FormatGUID(_GUID_Aufnahme, Me.Application.Database.OLEDBConnection) & " AND ID_Zusatzinfo=" & ID_Zusatzinfo, Me.Application.Database.CommandTimeOut, Me.Application.Database.OLEDBTransaction), "").ToString()
 			' No stored row: entry and field are kept so that a later Store can insert the record.
 			If _GUID_Detail.Trim = "" Then
 				_ID_Zusatzinfo = ID_Zusatzinfo
-				_GUID_Aufnahme = clsGlobalFunctions.FormatGUID_Std(GUID_Aufnahme)
+				_GUID_Aufnahme = Standard.Components.clsGlobalFunctions.FormatGUID_Std(GUID_Aufnahme)
 				Exit Sub
 			End If
 			Call ReadFromDatabase()
@@ -332,8 +332,8 @@ Public Class clsAufnahmeDetail
 		Call Me.ClearData(True)
 		With oRow
 			' The row mirrors stored data, so the object starts with no pending changes.
-			_GUID_Detail = clsGlobalFunctions.FormatGUID_Std(NZ(.Item("GUID_Detail"), "").ToString)
-			_GUID_Aufnahme = clsGlobalFunctions.FormatGUID_Std(NZ(.Item("GUID_Aufnahme"), "").ToString)
+			_GUID_Detail = Standard.Components.clsGlobalFunctions.FormatGUID_Std(NZ(.Item("GUID_Detail"), "").ToString)
+			_GUID_Aufnahme = Standard.Components.clsGlobalFunctions.FormatGUID_Std(NZ(.Item("GUID_Aufnahme"), "").ToString)
 			_ID_Zusatzinfo = CInt(NZ(.Item("ID_Zusatzinfo"), 0))
 			_ID_Referenz = CInt(NZ(.Item("ID_Referenz"), 0))
 			_Wert = CStr(NZ(.Item("Wert"), ""))
@@ -360,7 +360,7 @@ Public Class clsAufnahmeDetail
 				_GUID_Detail = ""
 				Exit Sub
 			Else
-				_GUID_Detail = clsGlobalFunctions.FormatGUID_Std(valstr.Trim)
+				_GUID_Detail = Standard.Components.clsGlobalFunctions.FormatGUID_Std(valstr.Trim)
 			End If
 		End If
 
@@ -379,11 +379,11 @@ Public Class clsAufnahmeDetail
 		End If
 		'Variablen setzen
 		With rst.Tables(0).Rows(0)
-			_GUID_Detail = clsGlobalFunctions.FormatGUID_Std(NZ(.Item("GUID_Detail"), "").ToString)
+			_GUID_Detail = Standard.Components.clsGlobalFunctions.FormatGUID_Std(NZ(.Item("GUID_Detail"), "").ToString)
 			_ID_Zusatzinfo = CInt(NZ(.Item("ID_Zusatzinfo"), 0))
 			_ID_Referenz = CInt(NZ(.Item("ID_Referenz"), 0))
 			_Wert = CStr(NZ(.Item("Wert"), ""))
-			_GUID_Aufnahme = clsGlobalFunctions.FormatGUID_Std(NZ(.Item("GUID_Aufnahme"), "").ToString)
+			_GUID_Aufnahme = Standard.Components.clsGlobalFunctions.FormatGUID_Std(NZ(.Item("GUID_Aufnahme"), "").ToString)
 
 			' Freshly loaded data counts as unchanged.
 			_HasChanges = False
@@ -439,9 +439,9 @@ Public Class clsAufnahmeDetail
 		If _GUID_Detail.Trim = "" Then
 			' Reuses an existing row for this entry and field, so Store does not add a second
 			' detail row for the same pair.
-			_GUID_Detail = clsGlobalFunctions.FormatGUID_Std(CStr(NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Detail", "tblAufnahmeDetails", "ID_Zusatzinfo=" & _ID_Zusatzinfo & " AND GUID_Aufnahme=" & FormatGUID(_GUID_Aufnahme, Application.Database.OLEDBConnection), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction), "")))
+			_GUID_Detail = Standard.Components.clsGlobalFunctions.FormatGUID_Std(CStr(NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Detail", "tblAufnahmeDetails", "ID_Zusatzinfo=" & _ID_Zusatzinfo & " AND GUID_Aufnahme=" & FormatGUID(_GUID_Aufnahme, Application.Database.OLEDBConnection), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction), "")))
 			'Falls immer noch nicht gefunden oder die Detailaufnahme noch nicht gespeichert wurde, wird eine neue GUID_Detail generiert.
-			If _GUID_Detail.Trim = "" Then _GUID_Detail = clsGlobalFunctions.FormatGUID_Std(System.Guid.NewGuid.ToString) 'Formatiert die Guid auf aktuellen Standard.
+			If _GUID_Detail.Trim = "" Then _GUID_Detail = Standard.Components.clsGlobalFunctions.FormatGUID_Std(System.Guid.NewGuid.ToString) 'Formatiert die Guid auf aktuellen Standard.
 		End If
 
 		' Nothing becomes an empty string so the Trim checks below cannot fail.

@@ -32,10 +32,10 @@ Public Class clsAufnahmeDetails
     ''' </summary>
     Public Property GUID_Aufnahme As String
         Get
-            Return clsGlobalFunctions.FormatGUID_Std(_GUID_Aufnahme)
+            Return Standard.Components.clsGlobalFunctions.FormatGUID_Std(_GUID_Aufnahme)
         End Get
         Set(ByVal Value As String)
-            _GUID_Aufnahme = clsGlobalFunctions.FormatGUID_Std(Value.Trim())
+            _GUID_Aufnahme = Standard.Components.clsGlobalFunctions.FormatGUID_Std(Value.Trim())
             ReloadData()
         End Set
     End Property
@@ -155,7 +155,7 @@ Public Class clsAufnahmeDetails
 
     Public Sub New(Application As clsApplication, GUID_Aufnahme As String)
         _App = Application
-        _GUID_Aufnahme = clsGlobalFunctions.FormatGUID_Std(GUID_Aufnahme)
+        _GUID_Aufnahme = Standard.Components.clsGlobalFunctions.FormatGUID_Std(GUID_Aufnahme)
         _Dataset = Nothing
     End Sub
 
@@ -182,7 +182,7 @@ Public Class clsAufnahmeDetails
         sL = ""
         sQ = ""
         Select Case _App.Database.DBMS
-            Case Enums.eDBMS.MS_Jet_OLEDB_4_0
+            Case Enums.eDBMS.eAccess
                 sL = "("
                 sQ = ")"
         End Select
@@ -211,7 +211,7 @@ Public Class clsAufnahmeDetails
         ReplaceAsStatements(Sql, _App.Database.OLEDBConnection)
 
         Select Case _App.NetObjects.Access.DBMS(_App.Database.OLEDBConnection)
-            Case Enums.eDBMS.MS_Jet_OLEDB_4_0
+            Case Enums.eDBMS.eAccess
                 ' Done after ReplaceAsStatements, on the finished SQL text.
                 Sql.Replace("LEFT OUTER JOIN", "LEFT JOIN")
         End Select

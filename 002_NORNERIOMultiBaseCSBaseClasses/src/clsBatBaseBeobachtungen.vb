@@ -351,7 +351,7 @@ Public Class clsBatBaseBeobachtungen
     Get
 
       Select Case _App.Database.DBMS
-        Case eDBMS.Oracle, eDBMS.MariaDB
+        Case eDBMS.eOracle, eDBMS.eMySQL
           Return Not (_App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblDatenZusatz", "GUID_Daten IN (SELECT GUID_Daten FROM tblDaten WHERE UPPER(Ringnummer) LIKE UPPER('" & _Ringnummer.Trim.Replace("'", "''") & "')) AND Flag_DataValid=0", 0, _App.Database.OLEDBTransaction, True) > 0)
         Case Else
           Return Not (_App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblDatenZusatz", "GUID_Daten IN (SELECT GUID_Daten FROM tblDaten WHERE Ringnummer LIKE '" & _Ringnummer.Trim.Replace("'", "''") & "') AND Flag_DataValid=0", 0, _App.Database.OLEDBTransaction, True) > 0)
@@ -369,7 +369,7 @@ Public Class clsBatBaseBeobachtungen
     Get
 
       Select Case _App.Database.DBMS
-        Case eDBMS.Oracle, eDBMS.MariaDB
+        Case eDBMS.eOracle, eDBMS.eMySQL
 
           Return Not (_App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblDatenZusatz", "GUID_Daten IN (SELECT GUID_Daten FROM tblDaten WHERE UPPER(Ringnummer) LIKE UPPER('" & _Ringnummer.Trim.Replace("'", "''") & "')) AND Flag_KorrekturDataValid=0", 0, _App.Database.OLEDBTransaction, True) > 0)
 
@@ -777,9 +777,9 @@ Public Class clsBatBaseBeobachtungen
         Select Case _App.Database.DBMS
           ' Oracle stores '' as NULL, so the NOT NULL test already drops empty ring numbers
           ' there. A <> '' test would match no rows.
-          Case eDBMS.Oracle
+          Case eDBMS.eOracle
             sql = "SELECT DISTINCT(Ringnummer) AS Ringnummer FROM tblDaten WHERE NOT Ringnummer IS NULL AND ID_AddIn=13"
-          Case eDBMS.MS_SQL
+          Case eDBMS.eSQLServer
             sql = "SELECT DISTINCT(Ringnummer) AS Ringnummer FROM tblDaten WHERE NOT Ringnummer IS NULL AND Ringnummer <> '' AND ID_AddIn=13"
           Case Else
             sql = "SELECT DISTINCT(Ringnummer) AS Ringnummer FROM tblDaten WHERE NOT Ringnummer IS NULL AND Ringnummer <> '' AND ID_AddIn=13"
@@ -1078,7 +1078,7 @@ Public Class clsBatBaseBeobachtungen
           ' SQL with TOP (1) and the others with TOP 1. Only the MS SQL and default queries test
           ' Ringnummer <> '' here.
           Select Case _App.Database.DBMS
-            Case eDBMS.Oracle
+            Case eDBMS.eOracle
               If (_Sort_Current_Datum Is Nothing) Then _Sort_Current_Datum = New DateTime(1900, 1, 1)
               ' Only rows with ID_FundTyp 540, the value the Beringungen filter selects, take
               ' part in this mode. A ring number without such a row is never reached when
@@ -1090,7 +1090,7 @@ Public Class clsBatBaseBeobachtungen
               sql &= ")"
               sql &= " AND ROWNUM < 2 ORDER BY Datum,Ringnummer"
 
-            Case eDBMS.MariaDB
+            Case eDBMS.eMySQL
               If (_Sort_Current_Datum Is Nothing) Then _Sort_Current_Datum = New DateTime(1900, 1, 1)
               sql = "SELECT Ringnummer AS Ringnummer,Datum AS Datum FROM tblDaten WHERE ID_FundTyp=" & 540
               sql &= " AND Ringnummer IN ("
@@ -1099,7 +1099,7 @@ Public Class clsBatBaseBeobachtungen
               sql &= ")"
               sql &= " ORDER BY Datum,Ringnummer LIMIT 1"
 
-            Case eDBMS.MS_SQL
+            Case eDBMS.eSQLServer
               If (_Sort_Current_Datum Is Nothing) Then _Sort_Current_Datum = New DateTime(1900, 1, 1)
               sql = "SELECT TOP (1) Ringnummer,Datum FROM tblDaten WHERE ID_FundTyp=" & 540
               sql &= " AND Ringnummer IN ("
@@ -1132,7 +1132,7 @@ Public Class clsBatBaseBeobachtungen
         Case eBatBaseSortModus.Erfassungsdatum
 
           Select Case _App.Database.DBMS
-            Case eDBMS.Oracle
+            Case eDBMS.eOracle
               If (_Sort_Current_Date_Create Is Nothing) Then _Sort_Current_Date_Create = New DateTime(1900, 1, 1)
               ' This mode looks at every record of a ring, not only the ringing, so the creation
               ' date of any record can place a ring number.
@@ -1143,7 +1143,7 @@ Public Class clsBatBaseBeobachtungen
               sql &= ")"
               sql &= " AND ROWNUM < 2 ORDER BY Date_Create,Ringnummer"
 
-            Case eDBMS.MariaDB
+            Case eDBMS.eMySQL
               If (_Sort_Current_Date_Create Is Nothing) Then _Sort_Current_Date_Create = New DateTime(1900, 1, 1)
               sql = "SELECT Ringnummer AS Ringnummer,Date_Create AS Date_Create FROM tblDaten"
               sql &= " WHERE Ringnummer IN ("
@@ -1152,7 +1152,7 @@ Public Class clsBatBaseBeobachtungen
               sql &= ")"
               sql &= " ORDER BY Date_Create,Ringnummer LIMIT 1"
 
-            Case eDBMS.MS_SQL
+            Case eDBMS.eSQLServer
               If (_Sort_Current_Date_Create Is Nothing) Then _Sort_Current_Date_Create = New DateTime(1900, 1, 1)
               sql = "SELECT TOP (1) Ringnummer,Date_Create FROM tblDaten"
               sql &= " WHERE Ringnummer IN ("
@@ -1185,9 +1185,9 @@ Public Class clsBatBaseBeobachtungen
           ' date modes it only selects ring numbers through the IN subquery, so there a matching
           ' recapture brings in the ring's ringing row.
           Select Case _App.Database.DBMS
-            Case eDBMS.Oracle
+            Case eDBMS.eOracle
               sql = "SELECT MIN(Ringnummer) AS Ringnummer FROM tblDaten WHERE NOT Ringnummer IS NULL AND ID_AddIn=" & 13
-            Case eDBMS.MS_SQL
+            Case eDBMS.eSQLServer
               sql = "SELECT MIN(Ringnummer) AS Ringnummer FROM tblDaten WHERE NOT Ringnummer IS NULL AND Ringnummer <> '' AND ID_AddIn=" & 13
             Case Else
               sql = "SELECT MIN(Ringnummer) AS Ringnummer FROM tblDaten WHERE NOT Ringnummer IS NULL AND Ringnummer <> '' AND ID_AddIn=" & 13
@@ -1225,7 +1225,7 @@ Public Class clsBatBaseBeobachtungen
         Case eBatBaseSortModus.Beringungsdatum
 
           Select Case _App.Database.DBMS
-            Case eDBMS.Oracle
+            Case eDBMS.eOracle
               If (_Sort_Current_Datum Is Nothing) Then _Sort_Current_Datum = New DateTime(1900, 1, 1)
               sql = "SELECT Ringnummer AS Ringnummer,Datum AS Datum FROM tblDaten WHERE ID_FundTyp=" & 540
               sql &= " AND Ringnummer IN ("
@@ -1234,7 +1234,7 @@ Public Class clsBatBaseBeobachtungen
               sql &= ")"
               sql &= " AND ROWNUM < 2 ORDER BY Datum DESC,Ringnummer DESC"
 
-            Case eDBMS.MariaDB
+            Case eDBMS.eMySQL
               If (_Sort_Current_Datum Is Nothing) Then _Sort_Current_Datum = New DateTime(1900, 1, 1)
               sql = "SELECT Ringnummer AS Ringnummer,Datum AS Datum FROM tblDaten WHERE ID_FundTyp=" & 540
               sql &= " AND Ringnummer IN ("
@@ -1243,7 +1243,7 @@ Public Class clsBatBaseBeobachtungen
               sql &= ")"
               sql &= " ORDER BY Datum DESC,Ringnummer DESC LIMIT 1"
 
-            Case eDBMS.MS_SQL
+            Case eDBMS.eSQLServer
               If (_Sort_Current_Datum Is Nothing) Then _Sort_Current_Datum = New DateTime(1900, 1, 1)
               sql = "SELECT TOP (1) Ringnummer,Datum FROM tblDaten WHERE ID_FundTyp=" & 540
               sql &= " AND Ringnummer IN ("
@@ -1275,7 +1275,7 @@ Public Class clsBatBaseBeobachtungen
         Case eBatBaseSortModus.Erfassungsdatum
 
           Select Case _App.Database.DBMS
-            Case eDBMS.Oracle
+            Case eDBMS.eOracle
 
               If (_Sort_Current_Date_Create Is Nothing) Then _Sort_Current_Date_Create = New DateTime(1900, 1, 1)
               sql = "SELECT Ringnummer AS Ringnummer,Date_Create AS Date_Create FROM tblDaten"
@@ -1285,7 +1285,7 @@ Public Class clsBatBaseBeobachtungen
               sql &= ")"
               sql &= " AND ROWNUM < 2 ORDER BY Date_Create DESC,Ringnummer DESC"
 
-            Case eDBMS.MariaDB
+            Case eDBMS.eMySQL
               If (_Sort_Current_Date_Create Is Nothing) Then _Sort_Current_Date_Create = New DateTime(1900, 1, 1)
               sql = "SELECT Ringnummer AS Ringnummer,Date_Create AS Date_Create FROM tblDaten"
               sql &= " WHERE Ringnummer IN ("
@@ -1294,7 +1294,7 @@ Public Class clsBatBaseBeobachtungen
               sql &= ")"
               sql &= " ORDER BY Date_Create DESC,Ringnummer DESC LIMIT 1"
 
-            Case eDBMS.MS_SQL
+            Case eDBMS.eSQLServer
               If (_Sort_Current_Date_Create Is Nothing) Then _Sort_Current_Date_Create = New DateTime(1900, 1, 1)
               sql = "SELECT TOP (1) Ringnummer,Date_Create FROM tblDaten"
               sql &= " WHERE Ringnummer IN ("
@@ -1323,10 +1323,10 @@ Public Class clsBatBaseBeobachtungen
         Case Else
 
           Select Case _App.Database.DBMS
-            Case eDBMS.Oracle
+            Case eDBMS.eOracle
               sql = "SELECT MAX(Ringnummer) AS Ringnummer FROM tblDaten WHERE NOT Ringnummer IS NULL AND ID_AddIn=" & 13
               If (Where.Trim <> "") Then sql &= " AND " & Where
-            Case eDBMS.MS_SQL
+            Case eDBMS.eSQLServer
               sql = "SELECT MAX(Ringnummer) AS Ringnummer FROM tblDaten WHERE NOT Ringnummer IS NULL AND Ringnummer <> '' AND ID_AddIn=" & 13
               If (Where.Trim <> "") Then sql &= " AND " & Where
             Case Else
@@ -1367,7 +1367,7 @@ Public Class clsBatBaseBeobachtungen
 
         Case eBatBaseSortModus.Beringungsdatum
           Select Case _App.Database.DBMS
-            Case eDBMS.Oracle
+            Case eDBMS.eOracle
               ' A missing cursor starts from 1900-01-01, so the first step reaches the earliest
               ' row dated after that.
               If (_Sort_Current_Datum Is Nothing) Then _Sort_Current_Datum = New DateTime(1900, 1, 1)
@@ -1379,7 +1379,7 @@ Public Class clsBatBaseBeobachtungen
               sql &= ")"
               sql &= " AND ROWNUM < 2 ORDER BY Datum,Ringnummer"
 
-            Case eDBMS.MariaDB
+            Case eDBMS.eMySQL
               If (_Sort_Current_Datum Is Nothing) Then _Sort_Current_Datum = New DateTime(1900, 1, 1)
 
               sql = "SELECT Ringnummer AS Ringnummer,Datum AS Datum FROM tblDaten WHERE ((Datum=" & clsGlobalFunctions.FormatDate(_Sort_Current_Datum, _App.Database.OLEDBConnection, False) & " AND Ringnummer>'" & _Ringnummer.Replace("'", "''") & "') OR Datum>" & clsGlobalFunctions.FormatDate(_Sort_Current_Datum, _App.Database.OLEDBConnection, False) & ") AND ID_FundTyp=" & 540
@@ -1389,7 +1389,7 @@ Public Class clsBatBaseBeobachtungen
               sql &= ")"
               sql &= " ORDER BY Datum,Ringnummer LIMIT 1"
 
-            Case eDBMS.MS_SQL
+            Case eDBMS.eSQLServer
               If (_Sort_Current_Datum Is Nothing) Then _Sort_Current_Datum = New DateTime(1900, 1, 1)
 
               sql = "SELECT TOP (1) Ringnummer,Datum FROM tblDaten WHERE ((Datum=" & clsGlobalFunctions.FormatDate(_Sort_Current_Datum, _App.Database.OLEDBConnection, False) & " AND Ringnummer>'" & _Ringnummer.Replace("'", "''") & "') OR Datum>" & clsGlobalFunctions.FormatDate(_Sort_Current_Datum, _App.Database.OLEDBConnection, False) & ") AND ID_FundTyp=" & 540
@@ -1424,7 +1424,7 @@ Public Class clsBatBaseBeobachtungen
         Case eBatBaseSortModus.Erfassungsdatum
 
           Select Case _App.Database.DBMS
-            Case eDBMS.Oracle
+            Case eDBMS.eOracle
               If (_Sort_Current_Date_Create Is Nothing) Then _Sort_Current_Date_Create = New DateTime(1900, 1, 1)
               sql = "SELECT Ringnummer AS Ringnummer,Date_Create AS Date_Create FROM tblDaten WHERE ((Date_Create=" & clsGlobalFunctions.FormatDate(_Sort_Current_Date_Create, _App.Database.OLEDBConnection, True) & " AND Ringnummer>'" & _Ringnummer.Replace("'", "''") & "') OR Date_Create>" & clsGlobalFunctions.FormatDate(_Sort_Current_Date_Create, _App.Database.OLEDBConnection, True) & ")"
               sql &= " AND Ringnummer IN ("
@@ -1433,7 +1433,7 @@ Public Class clsBatBaseBeobachtungen
               sql &= ")"
               sql &= " AND ROWNUM < 2 ORDER BY Date_Create,Ringnummer"
 
-            Case eDBMS.MariaDB
+            Case eDBMS.eMySQL
               If (_Sort_Current_Date_Create Is Nothing) Then _Sort_Current_Date_Create = New DateTime(1900, 1, 1)
               sql = "SELECT Ringnummer AS Ringnummer,Date_Create AS Date_Create FROM tblDaten WHERE ((Date_Create=" & clsGlobalFunctions.FormatDate(_Sort_Current_Date_Create, _App.Database.OLEDBConnection, True) & " AND Ringnummer>'" & _Ringnummer.Replace("'", "''") & "') OR Date_Create>" & clsGlobalFunctions.FormatDate(_Sort_Current_Date_Create, _App.Database.OLEDBConnection, True) & ")"
               sql &= " AND Ringnummer IN ("
@@ -1442,7 +1442,7 @@ Public Class clsBatBaseBeobachtungen
               sql &= ")"
               sql &= " ORDER BY Date_Create,Ringnummer LIMIT 1"
 
-            Case eDBMS.MS_SQL
+            Case eDBMS.eSQLServer
               If (_Sort_Current_Date_Create Is Nothing) Then _Sort_Current_Date_Create = New DateTime(1900, 1, 1)
               sql = "SELECT TOP (1) Ringnummer,Date_Create FROM tblDaten WHERE ((Date_Create=" & clsGlobalFunctions.FormatDate(_Sort_Current_Date_Create, _App.Database.OLEDBConnection, True) & " AND Ringnummer>'" & _Ringnummer.Replace("'", "''") & "') OR Date_Create>" & clsGlobalFunctions.FormatDate(_Sort_Current_Date_Create, _App.Database.OLEDBConnection, True) & ")"
               sql &= " AND Ringnummer IN ("
@@ -1474,12 +1474,12 @@ Public Class clsBatBaseBeobachtungen
 
           Select Case _App.Database.DBMS
 
-            Case eDBMS.Oracle
+            Case eDBMS.eOracle
               ' Ring numbers compare as text in the database's collation, so "A10" comes before
               ' "A9".
               sql = "SELECT MIN(Ringnummer) AS Ringnummer FROM tblDaten WHERE Ringnummer > '" & _Ringnummer.Replace("'", "''") & "' AND NOT Ringnummer IS NULL AND ID_AddIn=" & 13
               If (Where.Trim <> "") Then sql &= " AND " & Where
-            Case eDBMS.MS_SQL
+            Case eDBMS.eSQLServer
               sql = "SELECT MIN(Ringnummer) AS Ringnummer FROM tblDaten WHERE Ringnummer > '" & _Ringnummer.Replace("'", "''") & "' AND NOT Ringnummer IS NULL AND Ringnummer <> '' AND ID_AddIn=" & 13
               If (Where.Trim <> "") Then sql &= " AND " & Where
             Case Else
@@ -1519,7 +1519,7 @@ Public Class clsBatBaseBeobachtungen
 
         Case eBatBaseSortModus.Beringungsdatum
           Select Case _App.Database.DBMS
-            Case eDBMS.Oracle
+            Case eDBMS.eOracle
               If (_Sort_Current_Datum Is Nothing) Then _Sort_Current_Datum = New DateTime(1900, 1, 1)
               sql = "SELECT Ringnummer AS Ringnummer,Datum AS Datum FROM tblDaten WHERE ((Datum=" & clsGlobalFunctions.FormatDate(_Sort_Current_Datum, _App.Database.OLEDBConnection, False) & " AND Ringnummer<'" & _Ringnummer.Replace("'", "''") & "') OR Datum<" & clsGlobalFunctions.FormatDate(_Sort_Current_Datum, _App.Database.OLEDBConnection, False) & ") AND ID_FundTyp=" & 540
               sql &= " AND Ringnummer IN ("
@@ -1528,7 +1528,7 @@ Public Class clsBatBaseBeobachtungen
               sql &= ")"
               sql &= " AND ROWNUM < 2 ORDER BY Datum DESC,Ringnummer DESC"
 
-            Case eDBMS.MariaDB
+            Case eDBMS.eMySQL
               If (_Sort_Current_Datum Is Nothing) Then _Sort_Current_Datum = New DateTime(1900, 1, 1)
               sql = "SELECT Ringnummer AS Ringnummer,Datum AS Datum FROM tblDaten WHERE ((Datum=" & clsGlobalFunctions.FormatDate(_Sort_Current_Datum, _App.Database.OLEDBConnection, False) & " AND Ringnummer<'" & _Ringnummer.Replace("'", "''") & "') OR Datum<" & clsGlobalFunctions.FormatDate(_Sort_Current_Datum, _App.Database.OLEDBConnection, False) & ") AND ID_FundTyp=" & 540
               sql &= " AND Ringnummer IN ("
@@ -1537,7 +1537,7 @@ Public Class clsBatBaseBeobachtungen
               sql &= ")"
               sql &= " ORDER BY Datum DESC,Ringnummer DESC LIMIT 1"
 
-            Case eDBMS.MS_SQL
+            Case eDBMS.eSQLServer
               If (_Sort_Current_Datum Is Nothing) Then _Sort_Current_Datum = New DateTime(1900, 1, 1)
               sql = "SELECT TOP (1) Ringnummer,Datum FROM tblDaten WHERE ((Datum=" & clsGlobalFunctions.FormatDate(_Sort_Current_Datum, _App.Database.OLEDBConnection, False) & " AND Ringnummer<'" & _Ringnummer.Replace("'", "''") & "') OR Datum<" & clsGlobalFunctions.FormatDate(_Sort_Current_Datum, _App.Database.OLEDBConnection, False) & ") AND ID_FundTyp=" & 540
               sql &= " AND Ringnummer IN ("
@@ -1569,7 +1569,7 @@ Public Class clsBatBaseBeobachtungen
         Case eBatBaseSortModus.Erfassungsdatum
 
           Select Case _App.Database.DBMS
-            Case eDBMS.Oracle
+            Case eDBMS.eOracle
               If (_Sort_Current_Date_Create Is Nothing) Then _Sort_Current_Date_Create = New DateTime(1900, 1, 1)
               sql = "SELECT Ringnummer AS Ringnummer,Date_Create AS Date_Create FROM tblDaten WHERE ((Date_Create=" & clsGlobalFunctions.FormatDate(_Sort_Current_Date_Create, _App.Database.OLEDBConnection, True) & " AND Ringnummer<'" & _Ringnummer.Replace("'", "''") & "') OR Date_Create<" & clsGlobalFunctions.FormatDate(_Sort_Current_Date_Create, _App.Database.OLEDBConnection, True) & ")"
               sql &= " AND Ringnummer IN ("
@@ -1578,7 +1578,7 @@ Public Class clsBatBaseBeobachtungen
               sql &= ")"
               sql &= " AND ROWNUM < 2 ORDER BY Date_Create DESC,Ringnummer DESC"
 
-            Case eDBMS.MariaDB
+            Case eDBMS.eMySQL
               If (_Sort_Current_Date_Create Is Nothing) Then _Sort_Current_Date_Create = New DateTime(1900, 1, 1)
               sql = "SELECT Ringnummer AS Ringnummer,Date_Create AS Date_Create FROM tblDaten WHERE ((Date_Create=" & clsGlobalFunctions.FormatDate(_Sort_Current_Date_Create, _App.Database.OLEDBConnection, True) & " AND Ringnummer<'" & _Ringnummer.Replace("'", "''") & "') OR Date_Create<" & clsGlobalFunctions.FormatDate(_Sort_Current_Date_Create, _App.Database.OLEDBConnection, True) & ")"
               sql &= " AND Ringnummer IN ("
@@ -1587,7 +1587,7 @@ Public Class clsBatBaseBeobachtungen
               sql &= ")"
               sql &= " ORDER BY Date_Create DESC,Ringnummer DESC LIMIT 1"
 
-            Case eDBMS.MS_SQL
+            Case eDBMS.eSQLServer
               If (_Sort_Current_Date_Create Is Nothing) Then _Sort_Current_Date_Create = New DateTime(1900, 1, 1)
               sql = "SELECT TOP (1) Ringnummer,Date_Create FROM tblDaten WHERE ((Date_Create=" & clsGlobalFunctions.FormatDate(_Sort_Current_Date_Create, _App.Database.OLEDBConnection, True) & " AND Ringnummer<'" & _Ringnummer.Replace("'", "''") & "') OR Date_Create<" & clsGlobalFunctions.FormatDate(_Sort_Current_Date_Create, _App.Database.OLEDBConnection, True) & ")"
               sql &= " AND Ringnummer IN ("
@@ -1618,10 +1618,10 @@ Public Class clsBatBaseBeobachtungen
         Case Else
 
           Select Case _App.Database.DBMS
-            Case eDBMS.Oracle
+            Case eDBMS.eOracle
               sql = "SELECT MAX(Ringnummer) AS Ringnummer FROM tblDaten WHERE Ringnummer < '" & _Ringnummer.Replace("'", "''") & "' AND NOT Ringnummer IS NULL AND ID_AddIn=" & 13
               If (Where.Trim <> "") Then sql &= " AND " & Where
-            Case eDBMS.MS_SQL
+            Case eDBMS.eSQLServer
               sql = "SELECT MAX(Ringnummer) AS Ringnummer FROM tblDaten WHERE Ringnummer < '" & _Ringnummer.Replace("'", "''") & "' AND NOT Ringnummer IS NULL AND Ringnummer <> '' AND ID_AddIn=" & 13
               If (Where.Trim <> "") Then sql &= " AND " & Where
             Case Else

@@ -204,19 +204,19 @@ Public Class clsBatBaseBeringungen
     Public ReadOnly Property Beringung_GUID_Daten() As String
         Get
             ' GUIDs are handed out in standard form, whatever form they were read in.
-            Return clsGlobalFunctions.FormatGUID_Std(_Beringung.GUID_Daten)
+            Return Standard.Components.clsGlobalFunctions.FormatGUID_Std(_Beringung.GUID_Daten)
         End Get
     End Property
 
     Public ReadOnly Property Beringung_GUID_Ort() As String
         Get
-            Return clsGlobalFunctions.FormatGUID_Std(_Beringung.GUID_Ort)
+            Return Standard.Components.clsGlobalFunctions.FormatGUID_Std(_Beringung.GUID_Ort)
         End Get
     End Property
 
     Public ReadOnly Property Beringung_GUID_Beobachter() As String
         Get
-            Return clsGlobalFunctions.FormatGUID_Std(_Beringung.GUID_Beobachter)
+            Return Standard.Components.clsGlobalFunctions.FormatGUID_Std(_Beringung.GUID_Beobachter)
         End Get
     End Property
 
@@ -337,7 +337,7 @@ Public Class clsBatBaseBeringungen
                 sb.Append("WHERE GUID_Literatur IN (" & sGUIDs & ")")
             End If
             ' Adapts the AS aliases to the connection's database type before the query runs.
-            clsGlobalFunctions.ReplaceAsStatements(sb,_App.Database.OLEDBConnection)
+            Standard.Components.clsGlobalFunctions.ReplaceAsStatements(sb,_App.Database.OLEDBConnection)
             Return _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection,sb.ToString,_App.Database.CommandTimeOut,False,_App.Database.OLEDBConnection)
         Catch ex As Exception
             Return Nothing
@@ -709,7 +709,7 @@ Public Class clsBatBaseBeringungen
                 ' Oracle stores empty strings as NULL, so the <> '' test is left out there; the IS
                 ' NULL test already covers it.
                 Select Case _App.Database.DBMS
-                    Case eDBMS.Oracle
+                    Case eDBMS.eOracle
                         sql = "SELECT DISTINCT(Ringnummer) AS Ringnummer FROM tblDaten WHERE NOT Ringnummer IS NULL AND ID_AddIn=13"
                     Case Else
                         sql = "SELECT DISTINCT(Ringnummer) AS Ringnummer FROM tblDaten WHERE NOT Ringnummer IS NULL AND Ringnummer <> '' AND ID_AddIn=13"
@@ -725,7 +725,7 @@ Public Class clsBatBaseBeringungen
                 End If
                 For Each r As System.Data.DataRow In ds.Tables(0).Rows
                     ' Blank values are skipped even where the query let them through.
-                    If clsGlobalFunctions.NZ(r("Ringnummer"),"").ToString.Trim <> "" Then
+                    If Standard.Components.clsGlobalFunctions.NZ(r("Ringnummer"),"").ToString.Trim <> "" Then
                         If Not lst.Contains(NZ(r("Ringnummer"),"")) Then
                             lst.Add(NZ(r("Ringnummer"),""))
                         End If
@@ -864,10 +864,10 @@ Public Class clsBatBaseBeringungen
             Dim dsM As DataSet = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection,"SELECT GUID_Literatur AS GUID_Literatur FROM tblLiteraturMapping WHERE GUID_Daten IN (SELECT GUID_Daten FROM tblDaten WHERE Ringnummer='" & _Ringnummer.Replace("'","''") & "' AND ID_AddIn=13)",_App.Database.CommandTimeOut,False,_App.Database.OLEDBTransaction)
             If Not dsM Is Nothing AndAlso dsM.Tables(0).Rows.Count > 0 Then
                 For Each dr As DataRow In dsM.Tables(0).Rows
-                    If (clsGlobalFunctions.NZ(dr("GUID_Literatur"),"")).ToString.Trim <> "" Then
+                    If (Standard.Components.clsGlobalFunctions.NZ(dr("GUID_Literatur"),"")).ToString.Trim <> "" Then
                         ' Stored in standard GUID form so later formatting and comparisons see one
                         ' format.
-                        _Mapping_Literatur.Add(clsGlobalFunctions.FormatGUID_Std(dr("GUID_Literatur").ToString))
+                        _Mapping_Literatur.Add(Standard.Components.clsGlobalFunctions.FormatGUID_Std(dr("GUID_Literatur").ToString))
                     End If
                 Next
             End If
@@ -902,7 +902,7 @@ Public Class clsBatBaseBeringungen
             End If
             sWhere = Me.WhereClause
             Select Case _App.Database.DBMS
-                Case eDBMS.Oracle
+                Case eDBMS.eOracle
                     If sWhere.Trim = "" Then
                         sql = "SELECT COUNT(*) FROM tblDaten WHERE NOT Ringnummer IS NULL AND ID_AddIn=13 AND Flag_Beringung IN (1,-1)"
                     Else
@@ -930,7 +930,7 @@ Public Class clsBatBaseBeringungen
                     End If
             End Select
             ' A NULL from the scalar query becomes 0.
-            Return CInt(clsGlobalFunctions.NZ(_App.NetObjects.Access.ExecuteScalar(_App.Database.OLEDBConnection,sql,_App.Database.CommandTimeOut,_App.Database.OLEDBTransaction),0))
+            Return CInt(Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.ExecuteScalar(_App.Database.OLEDBConnection,sql,_App.Database.CommandTimeOut,_App.Database.OLEDBTransaction),0))
         Catch ex As Exception
             Return 0
         End Try
@@ -996,7 +996,7 @@ Public Class clsBatBaseBeringungen
                     ' Each database gets its own one-row limit: ROWNUM for Oracle, TOP (1) for SQL
                     ' Server CE and TOP 1 for the rest. Oracle also omits the <> '' test.
                     Select Case _App.Database.DBMS
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             ' The cursor needs a date to compare with; 1900-01-01 serves when none
                             ' has been set.
                             If Not _Sort_Current_Datum.HasValue Then
@@ -1010,7 +1010,7 @@ Public Class clsBatBaseBeringungen
                             End If
                             sql = sql & ")"
                             sql = sql & " AND ROWNUM < 2 ORDER BY Datum,Ringnummer"
-                        Case eDBMS.SQLServerCE
+                        Case eDBMS.eSQLServerCompact
                             If Not _Sort_Current_Datum.HasValue Then
                                 _Sort_Current_Datum = New Date(1900,1,1)
                             End If
@@ -1055,7 +1055,7 @@ Public Class clsBatBaseBeringungen
                 ' ringing row.
                 Case clsEnums.eBatBaseSortModus.DateCreate
                     Select Case _App.Database.DBMS
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             If Not _Sort_Current_Date_Create.HasValue Then
                                 _Sort_Current_Date_Create = New Date(1900,1,1)
                             End If
@@ -1067,7 +1067,7 @@ Public Class clsBatBaseBeringungen
                             End If
                             sql = sql & ")"
                             sql = sql & " AND ROWNUM < 2 ORDER BY Date_Create,Ringnummer"
-                        Case eDBMS.SQLServerCE
+                        Case eDBMS.eSQLServerCompact
                             If Not _Sort_Current_Date_Create.HasValue Then
                                 _Sort_Current_Date_Create = New Date(1900,1,1)
                             End If
@@ -1109,7 +1109,7 @@ Public Class clsBatBaseBeringungen
                 ' itself is the position.
                 Case Else
                     Select Case _App.Database.DBMS
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             sql = "SELECT MIN(Ringnummer) AS Ringnummer FROM tblDaten WHERE NOT Ringnummer IS NULL AND ID_AddIn=13"
                         Case Else
                             sql = "SELECT MIN(Ringnummer) AS Ringnummer FROM tblDaten WHERE NOT Ringnummer IS NULL AND Ringnummer <> '' AND ID_AddIn=13"
@@ -1146,7 +1146,7 @@ Public Class clsBatBaseBeringungen
             Select Case _Sort_Modus
                 Case clsEnums.eBatBaseSortModus.DatumBeringung
                     Select Case _App.Database.DBMS
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             If Not _Sort_Current_Datum.HasValue Then
                                 _Sort_Current_Datum = New Date(1900,1,1)
                             End If
@@ -1158,7 +1158,7 @@ Public Class clsBatBaseBeringungen
                             End If
                             sql = sql & ")"
                             sql = sql & " AND ROWNUM < 2 ORDER BY Datum DESC,Ringnummer DESC"
-                        Case eDBMS.SQLServerCE
+                        Case eDBMS.eSQLServerCompact
                             If Not _Sort_Current_Datum.HasValue Then
                                 _Sort_Current_Datum = New Date(1900,1,1)
                             End If
@@ -1198,7 +1198,7 @@ Public Class clsBatBaseBeringungen
                     End If
                 Case clsEnums.eBatBaseSortModus.DateCreate
                     Select Case _App.Database.DBMS
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             If Not _Sort_Current_Date_Create.HasValue Then
                                 _Sort_Current_Date_Create = New Date(1900,1,1)
                             End If
@@ -1210,7 +1210,7 @@ Public Class clsBatBaseBeringungen
                             End If
                             sql = sql & ")"
                             sql = sql & " AND ROWNUM < 2 ORDER BY Date_Create DESC,Ringnummer DESC"
-                        Case eDBMS.SQLServerCE
+                        Case eDBMS.eSQLServerCompact
                             If Not _Sort_Current_Date_Create.HasValue Then
                                 _Sort_Current_Date_Create = New Date(1900,1,1)
                             End If
@@ -1250,7 +1250,7 @@ Public Class clsBatBaseBeringungen
                     End If
                 Case Else
                     Select Case _App.Database.DBMS
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             sql = "SELECT MAX(Ringnummer) AS Ringnummer FROM tblDaten WHERE NOT Ringnummer IS NULL AND ID_AddIn=13"
                             If sWhere.Trim <> "" Then
                                 sql = sql & " AND " & sWhere
@@ -1292,7 +1292,7 @@ Public Class clsBatBaseBeringungen
             Select Case _Sort_Modus
                 Case clsEnums.eBatBaseSortModus.DatumBeringung
                     Select Case _App.Database.DBMS
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             If Not _Sort_Current_Datum.HasValue Then
                                 _Sort_Current_Datum = New Date(1900,1,1)
                             End If
@@ -1304,7 +1304,7 @@ Public Class clsBatBaseBeringungen
                             End If
                             sql = sql & ")"
                             sql = sql & " AND ROWNUM < 2 ORDER BY Datum,Ringnummer"
-                        Case eDBMS.SQLServerCE
+                        Case eDBMS.eSQLServerCompact
                             If Not _Sort_Current_Datum.HasValue Then
                                 _Sort_Current_Datum = New Date(1900,1,1)
                             End If
@@ -1344,7 +1344,7 @@ Public Class clsBatBaseBeringungen
                     End If
                 Case clsEnums.eBatBaseSortModus.DateCreate
                     Select Case _App.Database.DBMS
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             If Not _Sort_Current_Date_Create.HasValue Then
                                 _Sort_Current_Date_Create = New Date(1900,1,1)
                             End If
@@ -1356,7 +1356,7 @@ Public Class clsBatBaseBeringungen
                             End If
                             sql = sql & ")"
                             sql = sql & " AND ROWNUM < 2 ORDER BY Date_Create,Ringnummer"
-                        Case eDBMS.SQLServerCE
+                        Case eDBMS.eSQLServerCompact
                             If Not _Sort_Current_Date_Create.HasValue Then
                                 _Sort_Current_Date_Create = New Date(1900,1,1)
                             End If
@@ -1398,7 +1398,7 @@ Public Class clsBatBaseBeringungen
                 ' one. The comparison is in string order, so "100" comes before "20".
                 Case Else
                     Select Case _App.Database.DBMS
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             sql = "SELECT MIN(Ringnummer) AS Ringnummer FROM tblDaten WHERE Ringnummer > '" & _Ringnummer.Replace("'","''") & "' AND NOT Ringnummer IS NULL AND ID_AddIn=13"
                             If sWhere.Trim <> "" Then
                                 sql = sql & " AND " & sWhere
@@ -1438,7 +1438,7 @@ Public Class clsBatBaseBeringungen
             Select Case _Sort_Modus
                 Case clsEnums.eBatBaseSortModus.DatumBeringung
                     Select Case _App.Database.DBMS
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             If Not _Sort_Current_Datum.HasValue Then
                                 _Sort_Current_Datum = New Date(1900,1,1)
                             End If
@@ -1450,7 +1450,7 @@ Public Class clsBatBaseBeringungen
                             End If
                             sql = sql & ")"
                             sql = sql & " AND ROWNUM < 2 ORDER BY Datum DESC,Ringnummer DESC"
-                        Case eDBMS.SQLServerCE
+                        Case eDBMS.eSQLServerCompact
                             If Not _Sort_Current_Datum.HasValue Then
                                 _Sort_Current_Datum = New Date(1900,1,1)
                             End If
@@ -1490,7 +1490,7 @@ Public Class clsBatBaseBeringungen
                     End If
                 Case clsEnums.eBatBaseSortModus.DateCreate
                     Select Case _App.Database.DBMS
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             If Not _Sort_Current_Date_Create.HasValue Then
                                 _Sort_Current_Date_Create = New Date(1900,1,1)
                             End If
@@ -1502,7 +1502,7 @@ Public Class clsBatBaseBeringungen
                             End If
                             sql = sql & ")"
                             sql = sql & " AND ROWNUM < 2 ORDER BY Date_Create DESC,Ringnummer DESC"
-                        Case eDBMS.SQLServerCE
+                        Case eDBMS.eSQLServerCompact
                             If Not _Sort_Current_Date_Create.HasValue Then
                                 _Sort_Current_Date_Create = New Date(1900,1,1)
                             End If
@@ -1544,7 +1544,7 @@ Public Class clsBatBaseBeringungen
                 ' in string order.
                 Case Else
                     Select Case _App.Database.DBMS
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             sql = "SELECT MAX(Ringnummer) AS Ringnummer FROM tblDaten WHERE Ringnummer < '" & _Ringnummer.Replace("'","''") & "' AND NOT Ringnummer IS NULL AND ID_AddIn=13"
                             If sWhere.Trim <> "" Then
                                 sql = sql & " AND " & sWhere
@@ -1579,10 +1579,10 @@ Public Class clsBatBaseBeringungen
             NewRingnummer = NewRingnummer.Replace(".","").Replace(" ","").Trim
             ' An old number recorded in tblRingnummerHistory resolves to the current number of the
             ' linked record. A search by a superseded ring number still finds the bat.
-            Dim sGUID As String = FormatGUID_Std(clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection,"GUID_Daten","tblRingnummerHistory","Ringnummer='" & NewRingnummer.Replace("'","''") & "'",_App.Database.CommandTimeOut,_App.Database.OLEDBTransaction),"").ToString)
+            Dim sGUID As String = FormatGUID_Std(Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection,"GUID_Daten","tblRingnummerHistory","Ringnummer='" & NewRingnummer.Replace("'","''") & "'",_App.Database.CommandTimeOut,_App.Database.OLEDBTransaction),"").ToString)
             Dim sDatenRingnummer As String
             If sGUID.Trim <> "" Then
-                sDatenRingnummer = clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection,"Ringnummer","tblDaten","GUID_Daten=" & FormatGUID(sGUID,_App.Database.OLEDBConnection,",",True),_App.Database.CommandTimeOut,_App.Database.OLEDBTransaction),"")
+                sDatenRingnummer = Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection,"Ringnummer","tblDaten","GUID_Daten=" & FormatGUID(sGUID,_App.Database.OLEDBConnection,",",True),_App.Database.CommandTimeOut,_App.Database.OLEDBTransaction),"")
             Else
                 ' A number not found in the history is used as given, even if no record carries
                 ' it. HasBeringung and HasWiederfunde then stay False.
@@ -1603,7 +1603,7 @@ Public Class clsBatBaseBeringungen
     Public Function Load_GUID_Daten(ByVal GUID_Daten As String) As Boolean
         Try
             Call Clear()
-            Dim sDatenRingnummer As String = clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection,"Ringnummer","tblDaten","GUID_Daten=" & FormatGUID(GUID_Daten,_App.Database.OLEDBConnection,",",True),_App.Database.CommandTimeOut,_App.Database.OLEDBTransaction),"")
+            Dim sDatenRingnummer As String = Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection,"Ringnummer","tblDaten","GUID_Daten=" & FormatGUID(GUID_Daten,_App.Database.OLEDBConnection,",",True),_App.Database.CommandTimeOut,_App.Database.OLEDBTransaction),"")
             If sDatenRingnummer.Trim = "" Then
                 Return False
             End If
@@ -1724,7 +1724,7 @@ Public Class clsBatBaseBeringungen
                 _Beringung = New clsBatBaseBeringung(_App)
                 Return
             End If
-            Call clsGlobalFunctions.WriteLogLineToFile(_App.System.NetLogFile,"Beringungen ReadFromDatabase")
+            Call Standard.Components.clsGlobalFunctions.WriteLogLineToFile(_App.System.NetLogFile,"Beringungen ReadFromDatabase")
             'Daten aktualisieren
             sql = "SELECT COUNT(*) AS Anzahl FROM tblDaten LEFT OUTER JOIN tblDatenZusatz ON tblDaten.GUID_Daten=tblDatenZusatz.GUID_Daten WHERE Ringnummer LIKE '" & _Ringnummer.Replace("'","''") & "' AND ID_AddIn=13 AND Flag_BatBaseDataValid=0"
             ' Records flagged invalid in tblDatenZusatz get their extra data recomputed before

@@ -128,10 +128,10 @@ Public Class clsBatBaseDataset
         Dim sSuffix As String = ""
         If _App.Database.OLEDBConnection IsNot Nothing Then
             Select Case _App.NetObjects.Access.DBMS(_App.Database.OLEDBConnection)
-                Case eDBMS.MSJET
+                Case eDBMS.eAccess
                     sPefix = "((((((((((((((" '14 "("
                     sSuffix = ")" '1 ")"
-                Case eDBMS.SQLOLEDB_MSSQL
+                Case eDBMS.eSQLServer
             End Select
         End If
         SQL.Append("SELECT tblDaten.GUID_Daten AS GUID_Daten,tblDaten.Ringnummer AS Ringnummer,tblDaten.GUID_Beobachter AS GUID_Beobachter,tblDaten.GUID_Ort AS GUID_Ort,")
@@ -191,9 +191,9 @@ Public Class clsBatBaseDataset
 
         If _App.Database.OLEDBConnection IsNot Nothing Then
             Select Case _App.NetObjects.Access.DBMS(_App.Database.OLEDBConnection)
-                Case eDBMS.MSJET
+                Case eDBMS.eAccess
                     SQL.Replace("LEFT OUTER JOIN", "LEFT JOIN")
-                Case eDBMS.SQLOLEDB_MSSQL
+                Case eDBMS.eSQLServer
             End Select
         End If
 
@@ -279,9 +279,9 @@ Public Class clsBatBaseDataset
     Public Function GetDBMSFieldName(ByVal sField As String) As String
         If _App.Database.OLEDBConnection IsNot Nothing Then
             Select Case _App.NetObjects.Access.DBMS(_App.Database.OLEDBConnection)
-                Case eDBMS.MSJET
+                Case eDBMS.eAccess
 
-                Case eDBMS.SQLOLEDB_MSSQL
+                Case eDBMS.eSQLServer
                     If sField.Length > 29 Then
                         sField = sField.Substring(0, 28) & "_"
                     End If

@@ -124,7 +124,7 @@ Public Class clsBatBaseFunctions
             Exit Sub
         End If
         Select Case Application.Database.DBMS
-            Case eDBMS.Oracle
+            Case eDBMS.eOracle
                 If Application.NetObjects.Access.DCount(Application.Database.OLEDBConnection, "*", "tblDaten", "Ringnummer='" & EscapeSql(Ringnummer) & "' AND ID_AddIn=13 AND Zentrale=''", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True) > 0 Then
                     Application.NetObjects.Access.Execute(Application.Database.OLEDBConnection, "UPDATE tblDaten SET Zentrale='" & EscapeSql(strZentrale.Trim) & "' WHERE Ringnummer='" & EscapeSql(Ringnummer) & "' AND ID_AddIn=13 AND Zentrale=''", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True)
                 End If
@@ -147,13 +147,13 @@ Public Class clsBatBaseFunctions
         strZentrale = GetZentrale(Ringnummer)
         If strZentrale.Trim = "" Then
             Select Case Application.Database.DBMS
-                Case eDBMS.Oracle
+                Case eDBMS.eOracle
                     ' Oracle stores an empty string as NULL, so NVL maps NULL to a blank for this
                     ' comparison.
                     strZentrale = "NVL(Zentrale,' ')=' '"
-                Case eDBMS.PostgreSQL
+                Case eDBMS.ePostGreSQL
                     strZentrale = "COALESCE(Zentrale,'')=''"
-                Case eDBMS.SQLServer
+                Case eDBMS.eSQLServer
                     strZentrale = "ISNULL(Zentrale,'')=''"
                 Case Else
                     strZentrale = "(Zentrale IS NULL OR Zentrale = '')"
@@ -164,7 +164,7 @@ Public Class clsBatBaseFunctions
             strZentrale = "UPPER(Zentrale)='" & EscapeSql(strZentrale.Trim.ToUpper) & "'"
         End If
         Select Case Application.Database.DBMS
-            Case eDBMS.Oracle
+            Case eDBMS.eOracle
                 ' Without GUID_Daten, any matching record counts. With it, the record itself is
                 ' excluded so that editing it is not reported as a duplicate.
                 If GUID_Daten.Trim = "" Then
@@ -176,7 +176,7 @@ Public Class clsBatBaseFunctions
                         Return True
                     End If
                 End If
-            Case eDBMS.PostgreSQL
+            Case eDBMS.ePostGreSQL
                 If GUID_Daten.Trim = "" Then
                     If Application.NetObjects.Access.DCount(Application.Database.OLEDBConnection, "*", "tblDaten", "UPPER(Ringnummer)='" & EscapeSql(Ringnummer.Trim.ToUpper) & "' AND " & strZentrale & " AND Datum=" & FormatDate(Datum, Application.Database.OLEDBConnection, False) & " AND GUID_Ort=" & FormatGUID(GUID_Ort, Application.Database.OLEDBConnection, ",", True) & " AND GUID_Beobachter=" & FormatGUID(GUID_Beobachter, Application.Database.OLEDBConnection, ",", True) & " AND ID_Art=" & ID_Art & " AND ID_Fundtyp=" & ID_FundTyp & " AND ID_AddIn=13", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True) > 0 Then
                         Return True
@@ -223,7 +223,7 @@ Public Class clsBatBaseFunctions
     Public Function ExistWiederfunde(Ringnummer As String) As Boolean
         If Ringnummer.Trim = "" Then Return True
         Select Case Application.Database.DBMS
-            Case eDBMS.Oracle
+            Case eDBMS.eOracle
                 ' ID_FundTyp 540 is the ringing report, as in ExistBeringung; any other type
                 ' counts as a recovery.
                 If Application.NetObjects.Access.DCount(Application.Database.OLEDBConnection, "*", "tblDaten", "Ringnummer='" & EscapeSql(Ringnummer) & "' AND ID_AddIn=13 AND ID_FundTyp <> " & 540, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True) > 0 Then Return True
@@ -333,7 +333,7 @@ Public Class clsBatBaseFunctions
         If Application.Database.OLEDBConnection Is Nothing Then Return False
         If Not Application.Database.OLEDBConnection Is Nothing Then
             Select Case Application.NetObjects.Access.DBMS(Application.Database.OLEDBConnection)
-                Case eDBMS.Access
+                Case eDBMS.eAccess
                     ' Access needs the first join wrapped in parentheses when a second join
                     ' follows. Other DBMS get empty strings here.
                     strIBDek = "("
@@ -354,7 +354,7 @@ Public Class clsBatBaseFunctions
         ' ordered by ID_FundTyp.
         strSql.Append("ORDER BY Ringnummer,Datum,ID_FundTyp")
         Select Case Application.NetObjects.Access.DBMS(Application.Database.OLEDBConnection)
-            Case eDBMS.Access
+            Case eDBMS.eAccess
                 ' The Access branch turns LEFT OUTER JOIN into LEFT JOIN before the query is sent.
                 strSql.Replace("LEFT OUTER JOIN", "LEFT JOIN")
         End Select

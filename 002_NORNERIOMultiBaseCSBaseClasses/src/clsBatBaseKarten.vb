@@ -82,7 +82,7 @@ Public Class clsBatBaseKarten
     If GUID_Daten.Trim = "" Then Return False
     ' Normalized before comparing and storing, so the same GUID written in another format is not
     ' queued twice.
-    GUID_Daten = clsGlobalFunctions.FormatGUID_Std(GUID_Daten)
+    GUID_Daten = Standard.Components.clsGlobalFunctions.FormatGUID_Std(GUID_Daten)
 
     strStapel = oReg.Get34uAppSetting(_App.Version.AppTitle, "BatBaseDruckStapel", "")
 
@@ -90,7 +90,7 @@ Public Class clsBatBaseKarten
     ' returns True without writing.
     _arrStapel = strStapel.Split("|")
     For Each _Eintrag In _arrStapel
-      If clsGlobalFunctions.GUID_Equal(_Eintrag, GUID_Daten) Then
+      If Standard.Components.clsGlobalFunctions.GUID_Equal(_Eintrag, GUID_Daten) Then
         Return True
       End If
     Next
@@ -111,7 +111,7 @@ Public Class clsBatBaseKarten
 
     ' Blank input returns False without touching the queue.
     If GUID_Daten.Trim = "" Then Return False
-    GUID_Daten = clsGlobalFunctions.FormatGUID_Std(GUID_Daten)
+    GUID_Daten = Standard.Components.clsGlobalFunctions.FormatGUID_Std(GUID_Daten)
 
     strStapel = oReg.Get34uAppSetting(_App.Version.AppTitle, "BatBaseDruckStapel", "")
     ' Rebuilds the list without every entry whose trimmed text equals the normalized GUID. Entries
@@ -275,11 +275,11 @@ Public Class clsBatBaseKarten
     ' A GUID matching the ringing record keeps intWFNum at 0, so the finding section stays blank.
     ' A recovery match sets intWFNum to its 1-based number, e.g. index 1 prints as "2.
     ' Wiederfund".
-    If clsGlobalFunctions.GUID_Equal(oBeringungen.Beringung_Data.GUID_Daten, GUID_Daten) Then
+    If Standard.Components.clsGlobalFunctions.GUID_Equal(oBeringungen.Beringung_Data.GUID_Daten, GUID_Daten) Then
       oBeringung = oBeringungen.Beringung_Data
     Else
       For i = 0 To oBeringungen.Wiederfunde_Count - 1
-        If clsGlobalFunctions.GUID_Equal(oBeringungen.Wiederfund_Data(i).GUID_Daten, GUID_Daten) Then
+        If Standard.Components.clsGlobalFunctions.GUID_Equal(oBeringungen.Wiederfund_Data(i).GUID_Daten, GUID_Daten) Then
           oBeringung = oBeringungen.Wiederfund_Data(i)
           intWFNum = i + 1
         End If

@@ -124,7 +124,7 @@ Public Class clsBatBaseSettings
             ' than being decoded.
             Dim s As String = .Get34uAppSetting(cAppTitle, cSection, "EMailSMTPPassword", "")
             If s.Trim <> "" Then
-                Me.EMailSMTPPassword = clsGlobalFunctions.FromBase64(s)
+                Me.EMailSMTPPassword = Standard.Components.clsGlobalFunctions.FromBase64(s)
             End If
 
             Me.EMailSMTPServer = .Get34uAppSetting(cAppTitle, cSection, "EMailSMTPServer", Me.EMailSMTPServer)
@@ -178,7 +178,7 @@ Public Class clsBatBaseSettings
             ' before stays in the registry. Otherwise the value is written as Base64 and decoded
             ' again in LoadData.
             If Me.EMailSMTPPassword.Trim <> "" Then
-                .Save34uAppSetting(cAppTitle, cSection, "EMailSMTPPassword", clsGlobalFunctions.ToBase64(Me.EMailSMTPPassword))
+                .Save34uAppSetting(cAppTitle, cSection, "EMailSMTPPassword", Standard.Components.clsGlobalFunctions.ToBase64(Me.EMailSMTPPassword))
             End If
             .Save34uAppSetting(cAppTitle, cSection, "EMailSMTPServer", Me.EMailSMTPServer)
             .Save34uAppSetting(cAppTitle, cSection, "EMailSMTPUsername", Me.EMailSMTPUsername)

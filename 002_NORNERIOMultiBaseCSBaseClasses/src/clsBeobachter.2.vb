@@ -290,7 +290,7 @@ Partial Public Class clsBeobachter
             ' is then a duplicate.
             If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblBeobachter", "GUID_Beobachter=" & FormatGUID(_GUID_Beobachter, _App.Database.OLEDBConnection, ",", True), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True) = 0 Then
                 Select Case _App.Database.DBMS
-                    Case eDBMS.SQLServerOLEDB, eDBMS.SQLServerDotNET
+                    Case eDBMS.eSQLServer, eDBMS.eSQLServer
                         ' On SQL Server both sides are upper-cased, so the match ignores case.
                         ' The other branch compares the trimmed text as it stands.
                         If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblBeobachter", "RTRIM(LTRIM(UPPER(Beobachter)))=UPPER(" & FormatValue(_Beobachter.Trim, True, True, "", _App.Database.DBMS, False, False, False) & ") AND NOT Flag_Deleted=1", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True) > 0 Then
@@ -318,7 +318,7 @@ Partial Public Class clsBeobachter
                 ' a code. For other person types the code is never checked.
                 If _Zentrale.Trim <> "" And ID_Personentyp = ePersonentyp.BirdBase_Zentrale Then
                     Select Case _App.Database.DBMS
-                        Case eDBMS.SQLServerOLEDB, eDBMS.SQLServerDotNET
+                        Case eDBMS.eSQLServer, eDBMS.eSQLServer
                             ' The centre code is upper-cased before it is compared. A
                             ' duplicate only adds an error and leaves r True.
                             If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblBeobachter", "RTRIM(LTRIM(UPPER(Zentrale)))=UPPER(" & FormatValue(_Zentrale.Trim.ToUpper, True, True, "", _App.Database.DBMS, False, False, False) & ") AND NOT Flag_Deleted=1", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True) > 0 Then _CanStoreErrors.Add("Das angegebene Zentralen-Kürzel ist bereits vorhanden.")
@@ -332,7 +332,7 @@ Partial Public Class clsBeobachter
                 ' guard the record would match its own row.
                 If NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Beobachter", "tblBeobachter", "GUID_Beobachter=" & FormatGUID(_GUID_Beobachter, _App.Database.OLEDBConnection, ",", True), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString.Trim.ToLower <> _Beobachter.ToLower Then
                     Select Case _App.Database.DBMS
-                        Case eDBMS.SQLServerOLEDB, eDBMS.SQLServerDotNET
+                        Case eDBMS.eSQLServer, eDBMS.eSQLServer
                             If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblBeobachter", "RTRIM(LTRIM(UPPER(Beobachter)))=UPPER(" & FormatValue(_Beobachter.Trim, True, True, "", _App.Database.DBMS, False, False, False) & ") AND NOT Flag_Deleted=1", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True) > 0 Then
                                 If DoQueryIfSameName Then
                                     If MessageBox.Show("Es ist bereits ein anderer Beobachter mit diesem Namen vorhanden." & vbNewLine & vbNewLine & "Möchten Sie diesen Beobachter dennoch speichern?", _App.Version.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> Windows.Forms.DialogResult.Yes Then r = False
@@ -358,7 +358,7 @@ Partial Public Class clsBeobachter
                     ' itself.
                     If NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Zentrale", "tblBeobachter", "GUID_Beobachter=" & FormatGUID(_GUID_Beobachter, _App.Database.OLEDBConnection, ",", True), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString.Trim.ToLower <> _Zentrale.ToLower Then
                         Select Case _App.Database.DBMS
-                            Case eDBMS.SQLServerOLEDB, eDBMS.SQLServerDotNET
+                            Case eDBMS.eSQLServer, eDBMS.eSQLServer
                                 If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblBeobachter", "RTRIM(LTRIM(UPPER(Zentrale)))=UPPER(" & FormatValue(_Zentrale.Trim.ToUpper, True, True, "", _App.Database.DBMS, False, False, False) & ") AND NOT Flag_Deleted=1", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True) > 0 Then _CanStoreErrors.Add("Das angegebene Zentralen-Kürzel ist bereits vorhanden.")
                             Case Else
                                 If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblBeobachter", "RTRIM(LTRIM(Zentrale))=" & FormatValue(_Zentrale.Trim.ToUpper, True, True, "", _App.Database.DBMS, False, False, False) & " AND NOT Flag_Deleted=1", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True) > 0 Then _CanStoreErrors.Add("Das angegebene Zentralen-Kürzel ist bereits vorhanden.")

@@ -9,10 +9,6 @@ Partial Public Class clsBeobachter
 
 #Region " Member Variables "
 
-  Private _ID_Personentyp As clsEnums.ePersonentyp = 0
-  Private _NewID As Integer = 0
-  Private _ID_Sprache As clsEnums.eSprache = clsEnums.eSprache.German
-  Private _ID_Adressierung As clsEnums.eAdressierung = clsEnums.eAdressierung.KeineAuswahl
 
 #End Region
 
@@ -26,7 +22,7 @@ Partial Public Class clsBeobachter
 
     ' The GUID is normalised before the read and the ID is cleared, so only one key is set when
     ' ReadFromDatabase runs.
-    _GUID_Beobachter = clsGlobalFunctions.FormatGUID_Std(GUID_Beobachter)
+    _GUID_Beobachter = Standard.Components.clsGlobalFunctions.FormatGUID_Std(GUID_Beobachter)
     _ID_Beobachter = 0
 
     ReadFromDatabase()
@@ -58,13 +54,13 @@ Partial Public Class clsBeobachter
     ' Access and MSSQL compare both sides upper-cased, so the match ignores case; on other systems
     ' the trimmed name is compared as the database compares text.
     Select Case _App.Database.DBMS
-      Case Enums.eDBMS.Access, Enums.eDBMS.MSSQL
+      Case Enums.eDBMS.eAccess, Enums.eDBMS.eSQLServer
         _ID_Beobachter = CInt(_App.NetObjects.Access.ExecuteScalar(_App.Database.OLEDBConnection, "SELECT ID_Beobachter AS ID_Beobachter FROM tblBeobachter WHERE RTRIM(LTRIM(UPPER(Beobachter)))=" &
-                                                                                                      "UPPER(" & clsGlobalFunctions.FormatValue(Beobachter.Trim, True, True, "", _App.Database.DBMS, False, False, False) & ") AND NOT Flag_Deleted=1",
+                                                                                                      "UPPER(" & Standard.Components.clsGlobalFunctions.FormatValue(Beobachter.Trim, True, True, "", _App.Database.DBMS, False, False, False) & ") AND NOT Flag_Deleted=1",
                                                                                                       _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True))
       Case Else
         _ID_Beobachter = CInt(_App.NetObjects.Access.ExecuteScalar(_App.Database.OLEDBConnection, "SELECT ID_Beobachter AS ID_Beobachter FROM tblBeobachter WHERE RTRIM(LTRIM(Beobachter))=" &
-                                                                                                      clsGlobalFunctions.FormatValue(Beobachter.Trim, True, True, "", _App.Database.DBMS, False, False, False) & " AND NOT Flag_Deleted=1",
+                                                                                                      Standard.Components.clsGlobalFunctions.FormatValue(Beobachter.Trim, True, True, "", _App.Database.DBMS, False, False, False) & " AND NOT Flag_Deleted=1",
                                                                                                       _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True))
     End Select
 
@@ -103,7 +99,7 @@ Partial Public Class clsBeobachter
     ' Loads the members of this person as a group: rows where this person is the parent.
     SQL.Append("SELECT tblBeobachterMapping.GUID_Mapping AS GUID_Mapping, tblBeobachterMapping.GUID_Beobachter AS GUID_Beobachter, tblBeobachter.Beobachter AS Beobachter ")
     SQL.Append("FROM tblBeobachterMapping INNER JOIN tblBeobachter ON tblBeobachterMapping.GUID_Beobachter = tblBeobachter.GUID_Beobachter ")
-    SQL.Append("WHERE GUID_ParentBeobachter=" & clsGlobalFunctions.FormatGUID(Me.GUID_Beobachter, _App.Database.OLEDBConnection, ",", True))
+    SQL.Append("WHERE GUID_ParentBeobachter=" & Standard.Components.clsGlobalFunctions.FormatGUID(Me.GUID_Beobachter, _App.Database.OLEDBConnection, ",", True))
 
     ' The list is recreated before the query, so a failed query leaves it empty rather than
     ' Nothing.
@@ -142,7 +138,7 @@ Partial Public Class clsBeobachter
     ' The reverse of the member list: groups this person belongs to, joined on the parent GUID.
     SQL.Append("SELECT tblBeobachterMapping.GUID_Mapping AS GUID_Mapping, tblBeobachterMapping.GUID_ParentBeobachter AS GUID_ParentBeobachter, tblBeobachter.Beobachter AS Beobachter ")
     SQL.Append("FROM tblBeobachterMapping INNER JOIN tblBeobachter ON tblBeobachterMapping.GUID_ParentBeobachter = tblBeobachter.GUID_Beobachter ")
-    SQL.Append("WHERE tblBeobachterMapping.GUID_Beobachter=" & clsGlobalFunctions.FormatGUID(Me.GUID_Beobachter, _App.Database.OLEDBConnection, ",", True))
+    SQL.Append("WHERE tblBeobachterMapping.GUID_Beobachter=" & Standard.Components.clsGlobalFunctions.FormatGUID(Me.GUID_Beobachter, _App.Database.OLEDBConnection, ",", True))
 
     _BeobachterGruppen = New SortedList(Of String, clsBeobachterMapping)
 
@@ -185,7 +181,7 @@ Partial Public Class clsBeobachter
     SQL.Append("tblBeobachterLizenzen.Datum_Start AS Datum_Start, tblBeobachterLizenzen.Datum_Ende AS Datum_Ende, ")
     SQL.Append("tblBeobachterLizenzen.ID_Bundesland AS ID_Bundesland, tblBeobachterLizenzen.Bemerkung AS Bemerkung ")
     SQL.Append("FROM tblBeobachterLizenzen ")
-    SQL.Append("WHERE tblBeobachterLizenzen.GUID_Beobachter=" & clsGlobalFunctions.FormatGUID(Me.GUID_Beobachter, _App.Database.OLEDBConnection, ",", True))
+    SQL.Append("WHERE tblBeobachterLizenzen.GUID_Beobachter=" & Standard.Components.clsGlobalFunctions.FormatGUID(Me.GUID_Beobachter, _App.Database.OLEDBConnection, ",", True))
 
     _BeobachterLizenzen = New SortedList(Of String, clsBeobachterLizenz)
 
@@ -199,8 +195,8 @@ Partial Public Class clsBeobachter
       With Lizenz
         ' Missing dates stay Nothing and a missing state becomes Keine_Auswahl.
         .SetData(NZ(DataRow("GUID_BeobachterLizenz").ToString, ""), Me.GUID_Beobachter,
-                 clsGlobalFunctions.DBValueToNullableDate(DataRow("Datum_Start"), True),
-                 clsGlobalFunctions.DBValueToNullableDate(DataRow("Datum_Ende"), True),
+                 Standard.Components.clsGlobalFunctions.DBValueToNullableDate(DataRow("Datum_Start"), True),
+                 Standard.Components.clsGlobalFunctions.DBValueToNullableDate(DataRow("Datum_Ende"), True),
                  CType(NZ(DataRow("ID_Bundesland"), Enums.eBundeslaender.Keine_Auswahl), Enums.eBundeslaender),
                  NZ(DataRow("Bemerkung").ToString, ""))
       End With
@@ -256,7 +252,7 @@ Partial Public Class clsBeobachter
     SQL.Append("FROM tblRinge ")
     SQL.Append("INNER JOIN tblRingserien ON tblRingserien.GUID_Ringserie = tblRinge.GUID_Ringserie ")
     ' Only rings whose use is Abgeschrieben are read.
-    SQL.Append("WHERE GUID_Beobachter=" & clsGlobalFunctions.FormatGUID(GUID_Beobachter, _App.Database.OLEDBConnection, ",", True) & " AND ID_Ringverwendung = " & clsEnums.eRingverwendung.Abgeschrieben & " ")
+    SQL.Append("WHERE GUID_Beobachter=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Beobachter, _App.Database.OLEDBConnection, ",", True) & " AND ID_Ringverwendung = " & clsEnums.eRingverwendung.Abgeschrieben & " ")
     ' Rows reach AddRing in series, number and date order.
     SQL.Append("ORDER BY Ringserie,Ringnummer,Date_Ausgabe")
 
@@ -265,7 +261,7 @@ Partial Public Class clsBeobachter
 
       Ringserie = NZ(DataRow("Ringserie"), "").ToString.Trim
       Ringnummer = NZ(DataRow("Ringnummer"), "").ToString.Trim
-      Ausgabedatum = clsGlobalFunctions.DBValueToNullableDate(DataRow("Date_Ausgabe"), True)
+      Ausgabedatum = Standard.Components.clsGlobalFunctions.DBValueToNullableDate(DataRow("Date_Ausgabe"), True)
       ID_Ringverwendung = CType(NZ(DataRow("ID_Ringverwendung"), 0), Integer)
 
       ' Rings without an issue date are left out of the report rows.

@@ -78,7 +78,7 @@ Partial Public Class clsBeobachter
         If HasChangesAdressierung Then GUID_VerweisBeobachterAddressIDSender = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_VerweisBeobachter", "tblBeobachter", "GUID_Beobachter=" & FormatGUID(GUID_Beobachter, _App.Database.OLEDBConnection) & "", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString
 
         Select Case _App.Database.DBMS
-            Case eDBMS.Oracle
+            Case eDBMS.eOracle
                 _App.NetObjects.Functions.OracleUpdateCLOB_DoWork(_App.Database.OLEDBConnection, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
                 ' On Oracle, any text over 4000 characters is queued in full as a CLOB update, and
                 ' only its first 4000 characters go into the statement. For example, a
@@ -252,7 +252,7 @@ Partial Public Class clsBeobachter
         If _App.NetObjects.Query.ExecuteNonQuery > 0 Then
             ' Queued CLOB texts are written only after the INSERT or UPDATE has affected a row, so
             ' their WHERE on GUID_Beobachter finds the record.
-            If _App.Database.DBMS = eDBMS.Oracle Then _App.NetObjects.Functions.OracleUpdateCLOB_DoWork(_App.Database.OLEDBConnection, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
+            If _App.Database.DBMS = eDBMS.eOracle Then _App.NetObjects.Functions.OracleUpdateCLOB_DoWork(_App.Database.OLEDBConnection, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
             If HasChangesAdressierung Then
                 ' An addressing change invalidates only unprinted letters (Date_Druck IS NULL).
                 ' This covers letters to this person, to the newly referenced person and to the
@@ -272,7 +272,7 @@ Partial Public Class clsBeobachter
         Else
             ' No row was written, so queued CLOB texts are dropped and are not applied along with
             ' a later save.
-            If _App.Database.DBMS = eDBMS.Oracle Then _App.NetObjects.Functions.OracleUpdateCLOB_Clear()
+            If _App.Database.DBMS = eDBMS.eOracle Then _App.NetObjects.Functions.OracleUpdateCLOB_Clear()
             Return False
         End If
     End Function

@@ -29,7 +29,7 @@ Partial Public Class clsBeobachter
   ''' present, so calling this on an already empty value does not mark the record dirty.
   ''' </summary>
   Public Sub Clear_GUID_Replace()
-    If Not clsGlobalFunctions.GUID_Equal(_GUID_Replace, "") Then
+    If Not Standard.Components.clsGlobalFunctions.GUID_Equal(_GUID_Replace, "") Then
       _GUID_Replace = ""
       _HasChanges = True
     End If
@@ -126,7 +126,7 @@ Partial Public Class clsBeobachter
       ' On MySQL and ORACLE the region name is matched through UPPER on both sides, so the lookup
       ' does not depend on the stored case. Other DBMS use a plain LIKE.
       Select Case _App.Database.DBMS
-        Case eDBMS.MySQL, eDBMS.ORACLE
+        Case eDBMS.eMySQL, eDBMS.eOracle
           ' If no matching region exists, NZ turns the missing value into an empty string. The
           ' person then has no home region.
           _GUID_Region = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Region", "tblRegionen", "ID_Regiontyp=" & 2 & " AND Flag_Deleted=0 AND UPPER(Region) LIKE UPPER('Deutschland')", 0, Nothing, True), "").ToString

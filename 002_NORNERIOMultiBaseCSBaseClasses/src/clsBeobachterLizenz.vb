@@ -192,7 +192,7 @@ Public Class clsBeobachterLizenz
         ' UPDATE. A 5000-character remark is written as 4000 characters inline, and the full
         ' text is written through the queue.
         Select Case Application.Database.DBMS
-            Case Enums.eDBMS.Oracle
+            Case Enums.eDBMS.eOracle
                 Application.NetObjects.Functions.OracleUpdateCLOB_DoWork(Application.Database.OLEDBConnection, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction)
                 If strBemerkung.Length > 4000 Then
                     Application.NetObjects.Functions.OracleUpdateCLOB_Add("tblBeobachterLizenzen", "Bemerkung", strBemerkung, "GUID_BeobachterLizenz=" & FormatGUID(_GUID_BeobachterLizenz, Application.Database.OLEDBConnection, ",", True))
@@ -225,7 +225,7 @@ Public Class clsBeobachterLizenz
         ' a later save.
         If Application.Database.Execute(SQLCmd.ToString) > 0 Then
             Select Case Application.Database.DBMS
-                Case Enums.eDBMS.Oracle
+                Case Enums.eDBMS.eOracle
                     Application.NetObjects.Functions.OracleUpdateCLOB_DoWork(Application.Database.OLEDBConnection, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction)
             End Select
 
@@ -240,7 +240,7 @@ Public Class clsBeobachterLizenz
             Return True
         Else
             Select Case Application.Database.DBMS
-                Case Enums.eDBMS.Oracle
+                Case Enums.eDBMS.eOracle
                     Application.NetObjects.Functions.OracleUpdateCLOB_Clear()
             End Select
             Return False

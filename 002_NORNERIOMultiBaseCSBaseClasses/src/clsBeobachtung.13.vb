@@ -203,7 +203,7 @@ Partial Public Class clsBeobachtung
         Dim sBemerkung As String = _Bemerkung.Trim
 
         Select Case _App.Database.DBMS
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
                 ' Oracle keeps Bemerkung inline only up to 4000 characters. Longer text is queued
                 ' for a separate CLOB update keyed by GUID_Daten, and the inline value is cut to
                 ' its first 4000 characters.
@@ -309,7 +309,7 @@ Partial Public Class clsBeobachtung
             End If
 
             Select Case _App.Database.DBMS
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
                     ' The queued CLOB updates run here, after the row exists, so the update keyed
                     ' by GUID_Daten can find it.
                     _App.NetObjects.Functions.OracleUpdateCLOB_DoWork(_App.Database.OLEDBConnection, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
@@ -349,7 +349,7 @@ Partial Public Class clsBeobachtung
         Else
             'Kein Datensatz gespeichert
             Select Case _App.Database.DBMS
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
                     ' Queued CLOB updates are dropped when no row was written, so they are not
                     ' carried into a later save.
                     _App.NetObjects.Functions.OracleUpdateCLOB_Clear()

@@ -162,34 +162,34 @@ Partial Public Class clsBeobachtung
                               & "LAEA1CellCode=" & sLAEA1CellCode & "," _
                               & "MTBQ=" & sMTBQ & "," _
                               )
-                sbText.Append("ID_Toleranz=" & FormatValue(_ID_Toleranz, False, True, "", eDBMS.None, False, False, False) & "," _
+                sbText.Append("ID_Toleranz=" & FormatValue(_ID_Toleranz, False, True, "", eDBMS.eUnbekannt, False, False, False) & "," _
                               & "Datum=" & sDatum & "," _
-                              & "Monat=" & FormatValue(_Monat, False, True, "", eDBMS.None, False, False, False) & "," _
+                              & "Monat=" & FormatValue(_Monat, False, True, "", eDBMS.eUnbekannt, False, False, False) & "," _
                               )
-                sbText.Append("Jahr=" & FormatValue(_Jahr, False, True, "", eDBMS.None, False, False, False) & "," _
+                sbText.Append("Jahr=" & FormatValue(_Jahr, False, True, "", eDBMS.eUnbekannt, False, False, False) & "," _
                               & "GUID_Beobachter=" & FormatGUID(_GUID_Beobachter, _App.Database.OLEDBConnection, ",", True) & "," _
                               )
                 sbText.Append("GUID_Herkunft=" & FormatGUID(_GUID_Herkunft, _App.Database.OLEDBConnection, ",", True) & "," _
-                              & "ID_GenauigkeitDatum=" & FormatValue(_ID_GenauigkeitDatum, False, True, "", eDBMS.None, False, False, False) & "," _
+                              & "ID_GenauigkeitDatum=" & FormatValue(_ID_GenauigkeitDatum, False, True, "", eDBMS.eUnbekannt, False, False, False) & "," _
                               )
                 sbText.Append("GUID_Ort=" & FormatGUID(_GUID_Ort, _App.Database.OLEDBConnection, ",", True) & "," _
                               )
                 sbText.Append("Flag_Basisort=" & FormatBoolean(_Flag_Basisort, _App.Database.OLEDBConnection) & "," _
                               )
-                sbText.Append("Hoehe=" & FormatValue(_Hoehe, False, True, "", eDBMS.None, False, False, False) & "," _
+                sbText.Append("Hoehe=" & FormatValue(_Hoehe, False, True, "", eDBMS.eUnbekannt, False, False, False) & "," _
                              & "Region=" & FormatValue(_Region.Trim, True, True, "", _App.Database.DBMS, True, False, False) & "," _
-                             & "Quelle=" & FormatValue(_Quelle.Trim, True, True, "", eDBMS.None, False, False, False) & "," _
+                             & "Quelle=" & FormatValue(_Quelle.Trim, True, True, "", eDBMS.eUnbekannt, False, False, False) & "," _
                              )
-                sbText.Append("xWGS84=" & FormatValue(_xWGS84, False, False, "", eDBMS.None, False, False, False) & "," _
-                              & "yWGS84=" & FormatValue(_yWGS84, False, False, "", eDBMS.None, False, False, False) & "," _
-                              & "Raster=" & FormatValue(sRaster, True, True, "", eDBMS.None, False, False, False) & "," _
-                              & "LAEARaster=" & FormatValue(sLAEARaster, True, True, "", eDBMS.None, False, False, False) & "," _
+                sbText.Append("xWGS84=" & FormatValue(_xWGS84, False, False, "", eDBMS.eUnbekannt, False, False, False) & "," _
+                              & "yWGS84=" & FormatValue(_yWGS84, False, False, "", eDBMS.eUnbekannt, False, False, False) & "," _
+                              & "Raster=" & FormatValue(sRaster, True, True, "", eDBMS.eUnbekannt, False, False, False) & "," _
+                              & "LAEARaster=" & FormatValue(sLAEARaster, True, True, "", eDBMS.eUnbekannt, False, False, False) & "," _
                               )
-                sbText.Append("Biotop=" & FormatValue(_Biotop.Trim, True, True, "", eDBMS.None, False, False, False) & "," _
+                sbText.Append("Biotop=" & FormatValue(_Biotop.Trim, True, True, "", eDBMS.eUnbekannt, False, False, False) & "," _
                               & "Flag_Service=" & FormatBoolean(_Flag_Service, _App.Database.OLEDBConnection) & ", " _
                               )
-                sbText.Append("ID_Herausgabegenauigkeit=" & FormatValue(_ID_Herausgabegenauigkeit, False, True, "", eDBMS.None, False, False, False) & "," _
-                              & "ID_Verwendung=" & FormatValue(_ID_Verwendung, False, True, "", eDBMS.None, False, False, False) & "," _
+                sbText.Append("ID_Herausgabegenauigkeit=" & FormatValue(_ID_Herausgabegenauigkeit, False, True, "", eDBMS.eUnbekannt, False, False, False) & "," _
+                              & "ID_Verwendung=" & FormatValue(_ID_Verwendung, False, True, "", eDBMS.eUnbekannt, False, False, False) & "," _
                               )
                 sbText.Append("Date_Changed=" & sDateCreate & " ")
                 ' The update excludes this record and every item that has a tblLockStatus row
@@ -208,7 +208,7 @@ Partial Public Class clsBeobachtung
 
                 sbText.Clear()
                 sbText.Append("UPDATE tblDatenZusatz SET " _
-                              & "WeitereBeobachter=" & FormatValue(_Zusatz_WeitereBeobachter.Trim, True, True, "", eDBMS.None, False, False, False) & " " _
+                              & "WeitereBeobachter=" & FormatValue(_Zusatz_WeitereBeobachter.Trim, True, True, "", eDBMS.eUnbekannt, False, False, False) & " " _
                               )
                 sbText.Append("WHERE GUID_Daten IN (SELECT GUID_Daten FROM tblDaten WHERE GUID_Group=" & FormatGUID(_GUID_Group, _App.Database.OLEDBConnection, ",", True) & " AND NOT GUID_Daten=" & FormatGUID(_GUID_Daten, _App.Database.OLEDBConnection, ",", True) & " AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0))")
 

@@ -8,7 +8,7 @@ Partial Public Class clsBeobachtung
   ' Returning Nothing from a Boolean function yields False, so a locked record or a user without
   ' edit rights gets False and nothing is deleted.
   If Me.IsLocked = True Then Return Nothing
-  If _App.User.HasRights(eUserRights.Bearbeiten, _GUID_User, "", "") = False Then Return Nothing
+  If _App.User.HasRights(eUserRights.eEdit, _GUID_User, "", "") = False Then Return Nothing
 
   ' Every delete runs on the shared connection and the current transaction, keyed only by this
   ' record's GUID_Daten. A new table that references GUID_Daten needs its own DELETE added here.

@@ -208,7 +208,7 @@ Partial Public Class clsBeobachtung
     ' a stored "3" with UTM1 (length 2) is rebuilt.
     If _Raster.Length < RasterLength Then MakeNeg1 = True
     If _Raster.Trim <> "0" AndAlso _Raster.Trim <> "" Then
-      If clsGlobalFunctions.IsNumber(_Raster) = False Then MakeNeg1 = True
+      If Standard.Components.clsGlobalFunctions.IsNumber(_Raster) = False Then MakeNeg1 = True
     Else
       MakeNeg1 = True
     End If
@@ -218,7 +218,7 @@ Partial Public Class clsBeobachtung
 
     If _LAEARaster.Length < RasterLength Then MakeNeg1 = True
     If _LAEARaster.Trim <> "0" AndAlso _LAEARaster.Trim <> "" Then
-      If clsGlobalFunctions.IsNumber(_LAEARaster) = False Then MakeNeg1 = True
+      If Standard.Components.clsGlobalFunctions.IsNumber(_LAEARaster) = False Then MakeNeg1 = True
     Else
       MakeNeg1 = True
     End If
@@ -270,7 +270,7 @@ Partial Public Class clsBeobachtung
   ''' throws on values outside the Integer range.
   ''' </summary>
   Public Function SetNewAnzahl(ByVal sAnzahl As String) As Boolean
-    If clsGlobalFunctions.IsNumber(sAnzahl.Trim) And sAnzahl.Contains(",") = False AndAlso sAnzahl.Contains(".") = False Then
+    If Standard.Components.clsGlobalFunctions.IsNumber(sAnzahl.Trim) And sAnzahl.Contains(",") = False AndAlso sAnzahl.Contains(".") = False Then
       _Anzahl_Min = CInt(sAnzahl.Trim)
       _Anzahl_Max = Nothing
       _ID_GenauigkeitAnzahl = CInt(clsEnums.eID_GenauigkeitAnzahl.Genau)
@@ -310,9 +310,9 @@ Partial Public Class clsBeobachtung
 
         If sSplit.Length <> 2 Then
           Return False
-        ElseIf clsGlobalFunctions.IsNumber(sSplit(0)) = False Then
+        ElseIf Standard.Components.clsGlobalFunctions.IsNumber(sSplit(0)) = False Then
           Return False
-        ElseIf clsGlobalFunctions.IsNumber(sSplit(1)) = False Then
+        ElseIf Standard.Components.clsGlobalFunctions.IsNumber(sSplit(1)) = False Then
           Return False
         ElseIf sSplit(0).Contains(",") = True Then
           Return False
@@ -336,7 +336,7 @@ Partial Public Class clsBeobachtung
         sAnzahl = sAnzahl.Replace("mehr als", "").Trim
         sAnzahl = sAnzahl.Replace("über", "").Trim
 
-        If clsGlobalFunctions.IsNumber(sAnzahl.Trim) = False Then
+        If Standard.Components.clsGlobalFunctions.IsNumber(sAnzahl.Trim) = False Then
           Return False
         ElseIf sAnzahl.Contains(",") = True Then
           Return False
@@ -357,7 +357,7 @@ Partial Public Class clsBeobachtung
         sAnzahl = sAnzahl.ToLower.Replace("ca.", "").Trim
         sAnzahl = sAnzahl.Replace("ca", "").Trim
 
-        If clsGlobalFunctions.IsNumber(sAnzahl.Trim) = False Then
+        If Standard.Components.clsGlobalFunctions.IsNumber(sAnzahl.Trim) = False Then
           Return False
         ElseIf sAnzahl.Contains(",") = True Then
           Return False
@@ -452,7 +452,7 @@ Partial Public Class clsBeobachtung
 
     If _GUID_Ort.Trim <> "" And Flag_Basisort = False Then Return False
 
-    If clsGlobalFunctions.IsNumber(NewRaster) Then
+    If Standard.Components.clsGlobalFunctions.IsNumber(NewRaster) Then
       _App.NetObjects.Fundpunkt.SetNewFundpunktTK25(NewMTB, CInt(NewRaster))
       ' _MTBQ is set before the coordinate check, so it stays changed when False is returned. On
       ' success it is overwritten by the quadrant that Fundpunkt reports.
@@ -468,7 +468,7 @@ Partial Public Class clsBeobachtung
       _ID_Toleranz = CInt(_App.NetObjects.Fundpunkt.Toleranz)
 
       _MTB = New System.Nullable(Of Integer)(NewMTB)
-      If clsGlobalFunctions.IsNumber(NewRaster) Then
+      If Standard.Components.clsGlobalFunctions.IsNumber(NewRaster) Then
         _MTBQ = _App.NetObjects.Fundpunkt.TK25Quadrant
       Else
         _MTBQ = Nothing
@@ -492,7 +492,7 @@ Partial Public Class clsBeobachtung
 
     If _GUID_Ort.Trim <> "" And Flag_Basisort = False Then Return False
 
-    If clsGlobalFunctions.IsNumber(NewRaster) Then
+    If Standard.Components.clsGlobalFunctions.IsNumber(NewRaster) Then
       _App.NetObjects.Fundpunkt.SetNewFundpunktLAEA(NewLAEA, CInt(NewRaster))
     Else
       _App.NetObjects.Fundpunkt.SetNewFundpunktLAEA(NewLAEA, 0)

@@ -58,7 +58,7 @@ Partial Public Class clsBeobachtung
                 ' Access compares case-insensitively through UPPER. Other databases use plain
                 ' equality, so case matching there follows the database's collation.
                 Select Case _App.Database.DBMS
-                    Case Enums.eDBMS.MS_Access_MDB, Enums.eDBMS.MS_Access_ACCDB
+                    Case Enums.eDBMS.eAccess, Enums.eDBMS.eAccess
                         ' Single quotes are doubled so the name stays inside the SQL literal,
                         ' e.g. O'Neil becomes 'O''Neil'.
                         tmpID = CInt(NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Toleranz", "tblToleranz", "UPPER(Toleranz)=UPPER('" & Value.Trim.Replace("'", "''") & "')", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0))
@@ -90,7 +90,7 @@ Partial Public Class clsBeobachtung
             If Not _Alter.Trim = Value.Trim Then
                 Dim tmpID As Integer
                 Select Case _App.Database.DBMS
-                    Case Enums.eDBMS.MS_Access_MDB, Enums.eDBMS.MS_Access_ACCDB
+                    Case Enums.eDBMS.eAccess, Enums.eDBMS.eAccess
                         ' The age name lives in the Altersdefinition column, not in a column
                         ' named Alter.
                         tmpID = CInt(NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Alter", "tblAlter", "UPPER(Altersdefinition)=UPPER('" & Value.Trim.Replace("'", "''") & "')", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0))
@@ -120,7 +120,7 @@ Partial Public Class clsBeobachtung
             If Not _Qualitaet.Trim = Value.Trim Then
                 Dim tmpID As Integer
                 Select Case _App.Database.DBMS
-                    Case Enums.eDBMS.MS_Access_MDB, Enums.eDBMS.MS_Access_ACCDB
+                    Case Enums.eDBMS.eAccess, Enums.eDBMS.eAccess
                         tmpID = CInt(NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Qualitaet", "tblQualitaet", "UPPER(Qualitaet)=UPPER('" & Value.Trim.Replace("'", "''") & "')", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0))
                     Case Else
                         tmpID = CInt(NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Qualitaet", "tblQualitaet", "Qualitaet='" & Value.Trim.Replace("'", "''") & "'", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0))
@@ -202,7 +202,7 @@ Partial Public Class clsBeobachtung
             If Not _Verhalten.Trim = Value.Trim Then
                 Dim tmpID As Integer
                 Select Case _App.Database.DBMS
-                    Case Enums.eDBMS.MS_Access_MDB, Enums.eDBMS.MS_Access_ACCDB
+                    Case Enums.eDBMS.eAccess, Enums.eDBMS.eAccess
                         ' Behaviour accepts either the full name or its Kuerzel. If the two
                         ' match different rows, which ID comes back depends on DLookup.
                         tmpID = CInt(NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Verhalten", "tblVerhalten", "UPPER(Verhalten)=UPPER('" & Value.Trim.Replace("'", "''") & "') OR UPPER(Kuerzel)=UPPER('" & Value.Trim.Replace("'", "''") & "')", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0))
@@ -228,7 +228,7 @@ Partial Public Class clsBeobachtung
             If Not _Reproduktion.Trim = Value.Trim Then
                 Dim tmpID As Integer
                 Select Case _App.Database.DBMS
-                    Case Enums.eDBMS.MS_Access_MDB, Enums.eDBMS.MS_Access_ACCDB
+                    Case Enums.eDBMS.eAccess, Enums.eDBMS.eAccess
                         ' Like behaviour, reproduction matches either the name or the Kuerzel
                         ' column.
                         tmpID = CInt(NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Reproduktion", "tblReproduktion", "UPPER(Reproduktion)=UPPER('" & Value.Trim.Replace("'", "''") & "') OR UPPER(Kuerzel)=UPPER('" & Value.Trim.Replace("'", "''") & "')", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0))
@@ -254,7 +254,7 @@ Partial Public Class clsBeobachtung
             If Not _Nachweistyp.Trim = Value.Trim Then
                 Dim tmpID As Integer
                 Select Case _App.Database.DBMS
-                    Case Enums.eDBMS.MS_Access_MDB, Enums.eDBMS.MS_Access_ACCDB
+                    Case Enums.eDBMS.eAccess, Enums.eDBMS.eAccess
                         ' Evidence type also matches on the name or the Kuerzel column.
                         tmpID = CInt(NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Nachweistyp", "tblNachweistyp", "UPPER(Nachweistyp)=UPPER('" & Value.Trim.Replace("'", "''") & "') OR UPPER(Kuerzel)=UPPER('" & Value.Trim.Replace("'", "''") & "')", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0))
                     Case Else

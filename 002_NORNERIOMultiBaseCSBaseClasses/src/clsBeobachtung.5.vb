@@ -26,7 +26,7 @@ Partial Public Class clsBeobachtung
                 ' On other systems it is a plain equality match. Doubling single quotes keeps the
                 ' name inside the SQL literal.
                 Select Case _App.Database.DBMS
-                    Case Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.PostgreSQL, Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.MariaDB
+                    Case Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL, Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.eMySQL
                         newID_Schicht = CInt(NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Schicht", "tblSchichten", "UPPER(Schicht)=UPPER('" & value.Trim.Replace("'", "''") & "')", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0))
                     Case Else
                         newID_Schicht = CInt(NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Schicht", "tblSchichten", "Schicht='" & value.Trim.Replace("'", "''") & "'", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0))
@@ -57,7 +57,7 @@ Partial Public Class clsBeobachtung
             If Not _Deckungsgrad.Trim = value.Trim Then
                 Dim newID_Deckungsgrad As Integer
                 Select Case _App.Database.DBMS
-                    Case Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.PostgreSQL, Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.MariaDB
+                    Case Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL, Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.eMySQL
                         newID_Deckungsgrad = CInt(NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Deckungsgrad", "tblDeckungsgrad", "UPPER(Deckungsgrad)=UPPER('" & value.Trim.Replace("'", "''") & "')", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0))
                     Case Else
                         newID_Deckungsgrad = CInt(NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Deckungsgrad", "tblDeckungsgrad", "Deckungsgrad='" & value.Trim.Replace("'", "''") & "'", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0))
@@ -85,7 +85,7 @@ Partial Public Class clsBeobachtung
             If Not _Wuchsstelle.Trim = value.Trim Then
                 Dim newID_Wuchsstelle As Integer
                 Select Case _App.Database.DBMS
-                    Case Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.PostgreSQL, Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.MariaDB
+                    Case Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL, Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.eMySQL
                         newID_Wuchsstelle = CInt(NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Wuchsstelle", "tblWuchsstelle", "UPPER(Wuchsstelle)=UPPER('" & value.Trim.Replace("'", "''") & "')", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0))
                     Case Else
                         newID_Wuchsstelle = CInt(NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Wuchsstelle", "tblWuchsstelle", "Wuchsstelle='" & value.Trim.Replace("'", "''") & "'", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0))
@@ -113,7 +113,7 @@ Partial Public Class clsBeobachtung
             If Not _Substrat.Trim = value.Trim Then
                 Dim newID_Substrat As Integer
                 Select Case _App.Database.DBMS
-                    Case Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.PostgreSQL, Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.MariaDB
+                    Case Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL, Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.eMySQL
                         newID_Substrat = CInt(NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Substrat", "tblSubstrat", "UPPER(Substrat)=UPPER('" & value.Trim.Replace("'", "''") & "')", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0))
                     Case Else
                         newID_Substrat = CInt(NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Substrat", "tblSubstrat", "Substrat='" & value.Trim.Replace("'", "''") & "'", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0))

@@ -22,7 +22,7 @@ Partial Public Class clsBeobachtung
         Dim sTableName As String
 
         Select Case _App.NetObjects.Access.DBMS(_App.Database.OLEDBConnection)
-            Case eDBMS.msAccess
+            Case eDBMS.eAccess
                 ' Access needs every join after the first wrapped in nested parentheses. This
                 ' string opens them all at once. Each later join closes one through
                 ' sKlammernRechts, so adding or removing a join means changing the number of
@@ -83,7 +83,7 @@ Partial Public Class clsBeobachtung
         sqlString.Append(sKlammernRechts & "LEFT OUTER JOIN tblToleranz ON " & sTableName & ".ID_Toleranz=tblToleranz.ID_Toleranz ")
         sqlString.Append(sKlammernRechts & "LEFT OUTER JOIN tblBeobachter ON " & sTableName & ".GUID_Beobachter=tblBeobachter.GUID_Beobachter ")
         Select Case _App.Database.DBMS
-            Case eDBMS.ORACLE
+            Case eDBMS.eOracle
                 ' Oracle rejects AS before a table alias, so this branch writes the aliases
                 ' without it. The Else branch must keep the same alias names.
                 sqlString.Append(sKlammernRechts & "LEFT OUTER JOIN tblBeobachter tblBestimmer ON " & sTableName & ".GUID_Bestimmer=tblBestimmer.GUID_Beobachter ")
@@ -123,7 +123,7 @@ Partial Public Class clsBeobachtung
         sqlString.Append("WHERE " & sTableName & ".GUID_Daten=" & clsGlobalFunctions.FormatGUID(_GUID_Daten, _App.Database.OLEDBConnection, ",", True))
 
         Select Case _App.NetObjects.Access.DBMS(_App.Database.OLEDBConnection)
-            Case eDBMS.msAccess
+            Case eDBMS.eAccess
                 ' Replacing on the finished text covers every join at once, so the join lines
                 ' above can use one spelling for all systems.
                 sqlString.Replace("LEFT OUTER JOIN", "LEFT JOIN")

@@ -85,7 +85,7 @@ Partial Public Class clsBeobachtung
                 ' On MySQL and Oracle both sides are wrapped in UPPER so the match ignores case.
                 ' On other systems the plain comparison follows the database's own collation.
                 Select Case _App.Database.DBMS
-                    Case eDBMS.MySQL, eDBMS.Oracle
+                    Case eDBMS.eMySQL, eDBMS.eOracle
                         ' Single quotes are doubled so the name stays inside the SQL literal. For
                         ' example, Kiefer's becomes 'Kiefer''s'.
                         mID = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Habitat", "tblHabitat", "UPPER(Habitat) LIKE UPPER('" & value.Trim.Replace("'", "''") & "')", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0)
@@ -115,7 +115,7 @@ Partial Public Class clsBeobachtung
             If _Material.Trim <> value.Trim Then
                 Dim mID As Integer
                 Select Case _App.Database.DBMS
-                    Case eDBMS.MySQL, eDBMS.Oracle
+                    Case eDBMS.eMySQL, eDBMS.eOracle
                         mID = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Material", "tblMaterial", "UPPER(Material) LIKE UPPER('" & value.Trim.Replace("'", "''") & "')", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0)
                     Case Else
                         mID = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Material", "tblMaterial", "Material LIKE '" & value.Trim.Replace("'", "''") & "'", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0)
@@ -139,7 +139,7 @@ Partial Public Class clsBeobachtung
             If _Besatz.Trim <> value.Trim Then
                 Dim mID As Integer
                 Select Case _App.Database.DBMS
-                    Case eDBMS.MySQL, eDBMS.Oracle
+                    Case eDBMS.eMySQL, eDBMS.eOracle
                         mID = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Besatz", "tblBesatz", "UPPER(Besatz) LIKE UPPER('" & value.Trim.Replace("'", "''") & "')", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0)
                     Case Else
                         mID = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Besatz", "tblBesatz", "Besatz LIKE '" & value.Trim.Replace("'", "''") & "'", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0)
@@ -163,7 +163,7 @@ Partial Public Class clsBeobachtung
             If _Revierstatus.Trim <> value.Trim Then
                 Dim mID As Integer
                 Select Case _App.Database.DBMS
-                    Case eDBMS.MySQL, eDBMS.Oracle
+                    Case eDBMS.eMySQL, eDBMS.eOracle
                         ' Revierstatus and the properties below compare with = rather than LIKE,
                         ' so the name must match exactly apart from case.
                         mID = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Revierstatus", "tblRevierstatus", "UPPER(Revierstatus)=UPPER('" & value.Trim.Replace("'", "''") & "')", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0)
@@ -190,7 +190,7 @@ Partial Public Class clsBeobachtung
             If _Einheit.Trim <> value.Trim Then
                 Dim mID As Integer
                 Select Case _App.Database.DBMS
-                    Case eDBMS.MySQL, eDBMS.Oracle
+                    Case eDBMS.eMySQL, eDBMS.eOracle
                         ' A unit is found either by its full name or by its abbreviation in
                         ' Kuerzel, so both spellings can be assigned.
                         mID = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Einheit", "tblEinheiten", "UPPER(Einheit) LIKE UPPER('" & value.Trim.Replace("'", "''") & "') OR UPPER(Kuerzel) LIKE UPPER('" & value.Trim.Replace("'", "''") & "')", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0)
@@ -216,7 +216,7 @@ Partial Public Class clsBeobachtung
             If _Verwendung.Trim <> value.Trim Then
                 Dim mID As Integer
                 Select Case _App.Database.DBMS
-                    Case eDBMS.MySQL, eDBMS.Oracle
+                    Case eDBMS.eMySQL, eDBMS.eOracle
                         mID = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Verwendung", "tblVerwendung", "UPPER(Verwendung)=UPPER('" & value.Trim.Replace("'", "''") & "')", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0)
 
                     Case Else
@@ -241,7 +241,7 @@ Partial Public Class clsBeobachtung
             If _Herausgabegenauigkeit.Trim <> value.Trim Then
                 Dim mID As Integer
                 Select Case _App.Database.DBMS
-                    Case eDBMS.MySQL, eDBMS.Oracle
+                    Case eDBMS.eMySQL, eDBMS.eOracle
                         mID = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Herausgabegenauigkeit", "tblHerausgabegenauigkeit", "UPPER(Herausgabegenauigkeit)=UPPER('" & value.Trim.Replace("'", "''") & "')", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0)
                     Case Else
                         mID = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Herausgabegenauigkeit", "tblHerausgabegenauigkeit", "Herausgabegenauigkeit='" & value.Trim.Replace("'", "''") & "'", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0)
@@ -265,7 +265,7 @@ Partial Public Class clsBeobachtung
             If _Quartiertyp.Trim <> value.Trim Then
                 Dim mID As Integer
                 Select Case _App.Database.DBMS
-                    Case eDBMS.MySQL, eDBMS.Oracle
+                    Case eDBMS.eMySQL, eDBMS.eOracle
                         mID = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Quartiertyp", "tblQuartiertyp", "UPPER(Quartiertyp)=UPPER('" & value.Trim.Replace("'", "''") & "')", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0)
 
                     Case Else
@@ -290,7 +290,7 @@ Partial Public Class clsBeobachtung
             If _Stadium.Trim <> value.Trim Then
                 Dim mID As Integer
                 Select Case _App.Database.DBMS
-                    Case eDBMS.MySQL, eDBMS.Oracle
+                    Case eDBMS.eMySQL, eDBMS.eOracle
                         mID = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Stadium", "tblStadium", "UPPER(Stadium)=UPPER('" & value.Trim.Replace("'", "''") & "')", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0)
                     Case Else
                         mID = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Stadium", "tblStadium", "Stadium='" & value.Trim.Replace("'", "''") & "'", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0)
@@ -314,7 +314,7 @@ Partial Public Class clsBeobachtung
             If _Substratzustand.Trim <> value.Trim Then
                 Dim mID As Integer
                 Select Case _App.Database.DBMS
-                    Case eDBMS.MySQL, eDBMS.Oracle
+                    Case eDBMS.eMySQL, eDBMS.eOracle
                         mID = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Substratzustand", "tblSubstratzustand", "UPPER(Substratzustand)=UPPER('" & value.Trim.Replace("'", "''") & "')", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0)
                     Case Else
                         mID = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Substratzustand", "tblSubstratzustand", "Substratzustand='" & value.Trim.Replace("'", "''") & "'", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0)
@@ -341,7 +341,7 @@ Partial Public Class clsBeobachtung
             If _Traegerbaum.Trim <> value.Trim Then
                 Dim mID As Integer
                 Select Case _App.Database.DBMS
-                    Case eDBMS.MySQL, eDBMS.Oracle
+                    Case eDBMS.eMySQL, eDBMS.eOracle
                         ' The setter matches against ItemValue, the same column the getter reads,
                         ' so a name just read can be assigned back and finds its own ID.
                         mID = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "UPPER(ItemValue)=UPPER('" & value.Trim.Replace("'", "''") & "') AND ID_UF=132", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0)

@@ -331,7 +331,7 @@ Public Class clsBeobachtungen
 
                 If Not _App.Database.OLEDBConnection Is Nothing Then
                     Select Case _App.NetObjects.Access.DBMS(_App.Database.OLEDBConnection)
-                        Case Is = eDBMS.Jet
+                        Case Is = eDBMS.eAccess
                             ' Access (Jet) accepts several joins in one FROM only when each
                             ' earlier join is wrapped in parentheses. Left opens them in front of
                             ' tblDaten, and each Right prefix below closes one. Adding or removing
@@ -510,7 +510,7 @@ Public Class clsBeobachtungen
             Case eDatasetTyp.tblDatenFFHMonitoring
                 If Not _App.Database.OLEDBConnection Is Nothing Then
                     Select Case _App.NetObjects.Access.DBMS(_App.Database.OLEDBConnection)
-                        Case Is = eDBMS.Jet
+                        Case Is = eDBMS.eAccess
                             ' Jet nesting as above: the number of "(" here must match the joins
                             ' below that carry the Right prefix.
                             Left = "((((((((((((((("
@@ -578,7 +578,7 @@ Public Class clsBeobachtungen
             Case eDatasetTyp.tblDatenGruppenbeobachtung
                 If Not _App.Database.OLEDBConnection Is Nothing Then
                     Select Case _App.NetObjects.Access.DBMS(_App.Database.OLEDBConnection)
-                        Case Is = eDBMS.Jet
+                        Case Is = eDBMS.eAccess
                             ' Jet nesting as above: the number of "(" here must match the joins
                             ' below that carry the Right prefix.
                             Left = "((((((((((((((("
@@ -619,7 +619,7 @@ Public Class clsBeobachtungen
                 ' The columns added here come from tables that are joined only inside the
                 ' IsServerDataBase block further down. This condition and that one must therefore
                 ' select the same databases, or the query references tables that are not joined.
-                If _App.Database.DBMS <> eDBMS.Jet Then
+                If _App.Database.DBMS <> eDBMS.eAccess Then
                     SQL.Append("tblVerhalten.Verhalten As Verhalten, ")
                     SQL.Append("tblReproduktion.Reproduktion As Reproduktion, ")
                     SQL.Append("tblQualitaet.Qualitaet As Qualitaet, ")
@@ -684,7 +684,7 @@ Public Class clsBeobachtungen
             Case eDatasetTyp.tblDatenArtenliste
                 If Not _App.Database.OLEDBConnection Is Nothing Then
                     Select Case _App.NetObjects.Access.DBMS(_App.Database.OLEDBConnection)
-                        Case Is = eDBMS.Jet
+                        Case Is = eDBMS.eAccess
                             ' Jet nesting as above: the number of "(" here must match the joins
                             ' below that carry the Right prefix.
                             Left = "(((((((((((((((("
@@ -780,7 +780,7 @@ Public Class clsBeobachtungen
             Case eDatasetTyp.tblDatenFFHAnalysisBeobachtungen
                 If Not _App.Database.OLEDBConnection Is Nothing Then
                     Select Case _App.NetObjects.Access.DBMS(_App.Database.OLEDBConnection)
-                        Case Is = eDBMS.Jet
+                        Case Is = eDBMS.eAccess
                             ' Jet nesting as above: the number of "(" here must match the joins
                             ' below that carry the Right prefix.
                             Left = "((((("
@@ -854,7 +854,7 @@ Public Class clsBeobachtungen
                 ' asking NetObjects.Access for the DBMS of the connection.
                 If Not _App.Database.OLEDBConnection Is Nothing Then
                     Select Case _App.Database.DBMS
-                        Case Is = eDBMS.Jet
+                        Case Is = eDBMS.eAccess
                             ' Jet nesting as above: the number of "(" here must match the joins
                             ' below that carry the Right prefix.
                             Left = "(((((((((((((((((((((((((((("
@@ -1103,7 +1103,7 @@ Public Class clsBeobachtungen
         ' whitespace.
         If Not _App.Database.OLEDBConnection Is Nothing Then
             Select Case _App.NetObjects.Access.DBMS(_App.Database.OLEDBConnection)
-                Case Is = eDBMS.Jet
+                Case Is = eDBMS.eAccess
                     SQL.Replace("LEFT OUTER JOIN", " LEFT JOIN")
             End Select
         End If

@@ -82,7 +82,7 @@ Public Class clsBeobachtungenDetails
         End If
         Select Case Application.Database.DBMS
 
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess
                 ' Access SQL does not take "LEFT OUTER JOIN", so the join keyword is rewritten
                 ' after the whole statement is built.
                 SQL.Replace("LEFT OUTER JOIN", "LEFT JOIN")
@@ -106,7 +106,7 @@ Public Class clsBeobachtungenDetails
         End If
         Select Case Application.Database.DBMS
 
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess
                 SQL.Replace("LEFT OUTER JOIN", "LEFT JOIN")
 
         End Select
@@ -123,7 +123,7 @@ Public Class clsBeobachtungenDetails
 
         Select Case Application.Database.DBMS
 
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess
 
                 ClauseStart = "((" : ClauseEnd = ")"
 
@@ -152,7 +152,7 @@ Public Class clsBeobachtungenDetails
 
         Select Case Application.Database.DBMS
 
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess
 
                 SQL.Replace("LEFT OUTER JOIN", "LEFT JOIN")
         End Select
@@ -190,7 +190,7 @@ Public Class clsBeobachtungenDetails
         End If
         Select Case Application.Database.DBMS
 
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess
 
                 SQL.Replace("LEFT OUTER JOIN", "LEFT JOIN")
 
@@ -208,8 +208,8 @@ Public Class clsBeobachtungenDetails
         Dim ClauseEnd As String = ""
 
         Select Case Application.Database.DBMS
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLServer
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess
 
                 ClauseStart = "(" : ClauseEnd = ")"
 
@@ -234,7 +234,7 @@ Public Class clsBeobachtungenDetails
 
         Select Case Application.Database.DBMS
 
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess
                 SQL.Replace("LEFT OUTER JOIN", "LEFT JOIN")
 
         End Select
@@ -251,8 +251,8 @@ Public Class clsBeobachtungenDetails
         Dim ClauseEnd As String = ""
 
         Select Case Application.Database.DBMS
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLServer
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess
 
                 ClauseStart = "(" : ClauseEnd = ")"
 
@@ -278,7 +278,7 @@ Public Class clsBeobachtungenDetails
 
         Select Case Application.Database.DBMS
 
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess
                 SQL.Replace("LEFT OUTER JOIN", "LEFT JOIN")
 
         End Select

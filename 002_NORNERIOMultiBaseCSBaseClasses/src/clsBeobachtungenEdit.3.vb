@@ -17,27 +17,16 @@ Partial Public Class clsBeobachtungenEdit
 #Region "Properties"
 
 
-    Public Property Application As clsApplication
 
 #End Region '===================================================================================================
 
 
 #Region "Save Data"
 
-    ''' <summary>
-    ''' Polled on every record and every result row. A cancelled check returns only what it had
-    ''' collected up to that point, and the return value does not show that it was cut short.
-    ''' </summary>
-    Public Property SaveDataCancelRequested As Boolean
 
 #End Region '=============================================================================================================
 
 
-    ''' <summary>
-    ''' Record GUIDs to check. They must be set before any of the checks run, and each entry
-    ''' goes through FormatGUID before it is put into the IN list.
-    ''' </summary>
-    Public Property GUID_Daten As List(Of String)
 
 
     ''' <summary>

@@ -57,7 +57,7 @@ Partial Public Class clsBeobachtungenList
                     End If
                     sFilter = NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(sFilter, _App.Database.DBMS, ",", True)
                     Select Case _App.Database.DBMS
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             sFilter = "UPPER(tblDaten.GUID_Daten) IN (" & sFilter.ToUpper & ")"
                         Case Else
                             sFilter = "tblDaten.GUID_Daten IN (" & sFilter & ")"
@@ -77,7 +77,7 @@ Partial Public Class clsBeobachtungenList
                     sFilter = FilterValue
                     If sFilter.Trim = "" Then Return "Dieser Filter lieferte keine Treffer."
                     Select Case _App.Database.DBMS
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             sFilter = "tblDaten.ID_Daten > 0" & " AND UPPER(tblDaten.GUID_User)=UPPER(" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(sFilter, _App.Database.DBMS, ",", True) & ")"
                         Case Else
                             sFilter = "tblDaten.ID_Daten > 0" & " AND tblDaten.GUID_User=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(sFilter, _App.Database.DBMS, ",", True)
@@ -108,7 +108,7 @@ Partial Public Class clsBeobachtungenList
                         Case "0"
                             sSpezRangeCondition = "Filter: Nein"
                             Select Case _App.Database.DBMS
-                                Case eDBMS.SQLServer, eDBMS.Oracle, eDBMS.PostgreSQL, eDBMS.MySQL
+                                Case eDBMS.eSQLServer, eDBMS.eOracle, eDBMS.ePostGreSQL, eDBMS.eMySQL
                                     sFilter = _App.Database.FilterTable & ".Flag_Filter=0"
                                 Case Else
                                     sFilter = "tblDaten.Flag_Filter=0"
@@ -116,7 +116,7 @@ Partial Public Class clsBeobachtungenList
                         Case Else
                             sSpezRangeCondition = "Filter: Ja"
                             Select Case _App.Database.DBMS
-                                Case eDBMS.SQLServer, eDBMS.Oracle, eDBMS.PostgreSQL, eDBMS.MySQL
+                                Case eDBMS.eSQLServer, eDBMS.eOracle, eDBMS.ePostGreSQL, eDBMS.eMySQL
                                     sFilter = _App.Database.FilterTable & ".Flag_Filter=1"
                                 Case Else
                                     sFilter = "tblDaten.Flag_Filter=1"
@@ -258,7 +258,7 @@ Partial Public Class clsBeobachtungenList
                     sSpezRangeCondition = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Artengruppe", "tblSpezielleArtengruppen", "ID_SpezielleGruppe=" & FilterValue, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "")
                     If sSpezRangeCondition.Trim <> "" Then sSpezRangeCondition = "Spezielle Artengruppe: " & sSpezRangeCondition & " (incl. untergeordnete Elemente)" Else sSpezRangeCondition = "ID_SpezielleGruppe: " & FilterValue & " (incl. untergeordnete Elemente)"
                     Select Case Application.Database.DBMS
-                        Case eDBMS.Oracle, eDBMS.PostgreSQL
+                        Case eDBMS.eOracle, eDBMS.ePostGreSQL
                             sFilter = "tblDaten.ID_Art IN (" &
                                  "SELECT a.ID_Art " &
                                  "FROM tblArten a JOIN " &
@@ -404,7 +404,7 @@ Partial Public Class clsBeobachtungenList
                     sSpezRangeCondition = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Atlas", "tblAtlas", "GUID_Atlas=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(FilterValue, _App.Database.OLEDBConnection, ",", True), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "")
                     If sSpezRangeCondition.Trim <> "" Then sSpezRangeCondition = "Atlas: " & sSpezRangeCondition Else sSpezRangeCondition = "GUID_Atlas: " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(FilterValue)
                     Select Case _App.Database.DBMS
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             sFilter = "UPPER(tblDaten.GUID_Atlas)=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(FilterValue, _App.Database.OLEDBConnection, ",", True).ToUpper
                         Case Else
                             sFilter = "tblDaten.GUID_Atlas=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(FilterValue, _App.Database.OLEDBConnection, ",", True)
@@ -412,14 +412,14 @@ Partial Public Class clsBeobachtungenList
                 Case eFilterModus.GUID_Beobachter
                     If FilterValue.Trim = "" Then Return "Keine gültige GUID_Beobachter"
                     Select Case _App.Database.DBMS
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             sSpezRangeCondition = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Beobachter", "tblBeobachter", "UPPER(GUID_Beobachter)=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(FilterValue, _App.Database.OLEDBConnection, ",", True).ToUpper, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "")
                         Case Else
                             sSpezRangeCondition = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Beobachter", "tblBeobachter", "GUID_Beobachter=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(FilterValue, _App.Database.OLEDBConnection, ",", True), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "")
                     End Select
                     If sSpezRangeCondition.Trim <> "" Then sSpezRangeCondition = "Beobachter: " & sSpezRangeCondition Else sSpezRangeCondition = "GUID_Beobachter: " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(FilterValue)
                     Select Case _App.Database.DBMS
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             sFilter = "UPPER(tblDaten.GUID_Beobachter)=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(FilterValue, _App.Database.OLEDBConnection, ",", True).ToUpper
                         Case Else
                             sFilter = "tblDaten.GUID_Beobachter=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(FilterValue, _App.Database.OLEDBConnection, ",", True)
@@ -427,14 +427,14 @@ Partial Public Class clsBeobachtungenList
                 Case eFilterModus.GUID_GeprueftVon
                     If FilterValue.Trim = "" Then Return "Keine gültige GUID_GeprueftVon"
                     Select Case _App.Database.DBMS
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             sSpezRangeCondition = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Beobachter", "tblBeobachter", "UPPER(GUID_Beobachter)=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(FilterValue, _App.Database.OLEDBConnection, ",", True).ToUpper, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "")
                         Case Else
                             sSpezRangeCondition = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Beobachter", "tblBeobachter", "GUID_Beobachter=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(FilterValue, _App.Database.OLEDBConnection, ",", True), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "")
                     End Select
                     If sSpezRangeCondition.Trim <> "" Then sSpezRangeCondition = "Geprüft von: " & sSpezRangeCondition Else sSpezRangeCondition = "GUID_GeprueftVon: " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(FilterValue)
                     Select Case _App.Database.DBMS
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             sFilter = "UPPER(tblDaten.GUID_GeprueftVon)=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(FilterValue, _App.Database.OLEDBConnection, ",", True).ToUpper
                         Case Else
                             sFilter = "tblDaten.GUID_GeprueftVon=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(FilterValue, _App.Database.OLEDBConnection, ",", True)
@@ -442,14 +442,14 @@ Partial Public Class clsBeobachtungenList
                 Case eFilterModus.GUID_Bestimmer
                     If FilterValue.Trim = "" Then Return "Keine gültige GUID_Bestimmer"
                     Select Case _App.Database.DBMS
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             sSpezRangeCondition = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Beobachter", "tblBeobachter", "UPPER(GUID_Beobachter)=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(FilterValue, _App.Database.OLEDBConnection, ",", True).ToUpper, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "")
                         Case Else
                             sSpezRangeCondition = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Beobachter", "tblBeobachter", "GUID_Beobachter=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(FilterValue, _App.Database.OLEDBConnection, ",", True), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "")
                     End Select
                     If sSpezRangeCondition.Trim <> "" Then sSpezRangeCondition = "Bestimmer: " & sSpezRangeCondition Else sSpezRangeCondition = "GUID_Bestimmer: " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(FilterValue)
                     Select Case _App.Database.DBMS
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             sFilter = "UPPER(tblDaten.GUID_Bestimmer)=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(FilterValue, _App.Database.OLEDBConnection, ",", True).ToUpper
                         Case Else
                             sFilter = "tblDaten.GUID_Bestimmer=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(FilterValue, _App.Database.OLEDBConnection, ",", True)
@@ -457,14 +457,14 @@ Partial Public Class clsBeobachtungenList
                 Case eFilterModus.GUID_Import
                     If FilterValue.Trim = "" Then Return "Keine gültige GUID_Import"
                     Select Case _App.Database.DBMS
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             sSpezRangeCondition = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "FileName", "tblImporte", "UPPER(GUID_Import) IN (" & FilterValue.ToUpper & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "")
                         Case Else
                             sSpezRangeCondition = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "FileName", "tblImporte", "GUID_Import IN (" & FilterValue & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "")
                     End Select
                     If sSpezRangeCondition.Trim <> "" Then sSpezRangeCondition = "Import: " & sSpezRangeCondition Else sSpezRangeCondition = "GUID_Import IN (" & FilterValue & ")"
                     Select Case _App.Database.DBMS
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             sFilter = "UPPER(tblDaten.GUID_Import) IN (" & FilterValue & ")"
                         Case Else
                             sFilter = "tblDaten.GUID_Import IN (" & FilterValue & ")"
@@ -472,7 +472,7 @@ Partial Public Class clsBeobachtungenList
                 Case eFilterModus.GUID_Import_Ringnummern
                     If FilterValue.Trim = "" Then Return "Keine gültige GUID_Import"
                     Select Case _App.Database.DBMS
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             sSpezRangeCondition = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "FileName", "tblImporte", "UPPER(GUID_Import) IN (" & FilterValue.ToUpper & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "")
                         Case Else
                             sSpezRangeCondition = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "FileName", "tblImporte", "GUID_Import IN (" & FilterValue & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "")
@@ -482,7 +482,7 @@ Partial Public Class clsBeobachtungenList
                 Case eFilterModus.GUID_Import_KorrekturInformationen
                     If FilterValue.Trim = "" Then Return "Keine gültige GUID_Import"
                     Select Case _App.Database.DBMS
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             sSpezRangeCondition = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "FileName", "tblImporte", "UPPER(GUID_Import) IN (" & FilterValue.ToUpper & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "")
                         Case Else
                             sSpezRangeCondition = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "FileName", "tblImporte", "GUID_Import IN (" & FilterValue & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "")
@@ -492,7 +492,7 @@ Partial Public Class clsBeobachtungenList
                 Case eFilterModus.GUID_Import_KorrekturElemente
                     If FilterValue.Trim = "" Then Return "Keine gültige GUID_Import"
                     Select Case _App.Database.DBMS
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             sSpezRangeCondition = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "FileName", "tblImporte", "UPPER(GUID_Import) IN (" & FilterValue.ToUpper & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "")
                         Case Else
                             sSpezRangeCondition = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "FileName", "tblImporte", "GUID_Import IN (" & FilterValue & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "")
@@ -502,14 +502,14 @@ Partial Public Class clsBeobachtungenList
                 Case eFilterModus.GUID_Datenbankherkunft
                     If FilterValue.Trim = "" Then Return "Keine gültige GUID_Datenbankherkunft"
                     Select Case _App.Database.DBMS
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             sSpezRangeCondition = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Datenbankherkunft", "tblDatenbankherkunft", "UPPER(GUID_Datenbankherkunft)=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(FilterValue, _App.Database.OLEDBConnection, ",", True).ToUpper, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "")
                         Case Else
                             sSpezRangeCondition = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Datenbankherkunft", "tblDatenbankherkunft", "GUID_Datenbankherkunft=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(FilterValue, _App.Database.OLEDBConnection, ",", True), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "")
                     End Select
                     If sSpezRangeCondition.Trim <> "" Then sSpezRangeCondition = "Datenbankherkunft: " & sSpezRangeCondition Else sSpezRangeCondition = "GUID_Datenbankherkunft: " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(FilterValue)
                     Select Case _App.Database.DBMS
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             sFilter = "UPPER(tblDaten.GUID_Datenbankherkunft)=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(FilterValue, _App.Database.OLEDBConnection, ",", True).ToUpper
                         Case Else
                             sFilter = "tblDaten.GUID_Datenbankherkunft=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(FilterValue, _App.Database.OLEDBConnection, ",", True)
@@ -517,14 +517,14 @@ Partial Public Class clsBeobachtungenList
                 Case eFilterModus.GUID_Herkunft
                     If FilterValue.Trim = "" Then Return "Keine gültige GUID_Herkunft"
                     Select Case _App.Database.DBMS
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             sSpezRangeCondition = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Herkunft", "tblHerkunft", "UPPER(GUID_Herkunft)=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(FilterValue, _App.Database.OLEDBConnection, ",", True).ToUpper, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "")
                         Case Else
                             sSpezRangeCondition = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Herkunft", "tblHerkunft", "GUID_Herkunft=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(FilterValue, _App.Database.OLEDBConnection, ",", True), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "")
                     End Select
                     If sSpezRangeCondition.Trim <> "" Then sSpezRangeCondition = "Herkunft: " & sSpezRangeCondition Else sSpezRangeCondition = "GUID_Herkunft: " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(FilterValue)
                     Select Case _App.Database.DBMS
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             sFilter = "UPPER(tblDaten.GUID_Herkunft)=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(FilterValue, _App.Database.OLEDBConnection, ",", True).ToUpper
                         Case Else
                             sFilter = "tblDaten.GUID_Herkunft=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(FilterValue, _App.Database.OLEDBConnection, ",", True)
@@ -532,14 +532,14 @@ Partial Public Class clsBeobachtungenList
                 Case eFilterModus.GUID_Sammlung
                     If FilterValue.Trim = "" Then Return "Keine gültige GUID_Sammlung"
                     Select Case _App.Database.DBMS
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             sSpezRangeCondition = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Sammlung", "tblSammlung", "UPPER(GUID_Sammlung)=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(FilterValue, _App.Database.OLEDBConnection, ",", True).ToUpper, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "")
                         Case Else
                             sSpezRangeCondition = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Sammlung", "tblSammlung", "GUID_Sammlung=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(FilterValue, _App.Database.OLEDBConnection, ",", True), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "")
                     End Select
                     If sSpezRangeCondition.Trim <> "" Then sSpezRangeCondition = "Sammlung: " & sSpezRangeCondition Else sSpezRangeCondition = "GUID_Sammlung: " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(FilterValue)
                     Select Case _App.Database.DBMS
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             sFilter = "UPPER(tblDaten.GUID_Sammlung)=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(FilterValue, _App.Database.OLEDBConnection, ",", True).ToUpper
                         Case Else
                             sFilter = "tblDaten.GUID_Sammlung=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(FilterValue, _App.Database.OLEDBConnection, ",", True)
@@ -547,42 +547,42 @@ Partial Public Class clsBeobachtungenList
                 Case eFilterModus.GUID_Ort
                     If FilterValue.Trim = "" Then Return "Keine gültige GUID_Ort"
                     Select Case _App.Database.DBMS
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             sSpezRangeCondition = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Ortsbezeichnung", "tblGeometrie", "UPPER(GUID_Ort)=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(FilterValue, _App.Database.OLEDBConnection, ",", True).ToUpper, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "")
                         Case Else
                             sSpezRangeCondition = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Ortsbezeichnung", "tblGeometrie", "GUID_Ort=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(FilterValue, _App.Database.OLEDBConnection, ",", True), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "")
                     End Select
                     If sSpezRangeCondition.Trim <> "" Then sSpezRangeCondition = "Ort: " & sSpezRangeCondition Else sSpezRangeCondition = "GUID_Ort: " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(FilterValue)
                     Select Case _App.Database.DBMS
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             sFilter = "UPPER(tblDaten.GUID_Ort)=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(FilterValue, _App.Database.OLEDBConnection, ",", True).ToUpper
                         Case Else
                             sFilter = "tblDaten.GUID_Ort=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(FilterValue, _App.Database.OLEDBConnection, ",", True)
                     End Select
                 Case eFilterModus.GUID_User
                     Select Case _App.Database.DBMS
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             sSpezRangeCondition = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "UserName", "tblUser", "UPPER(GUID_User)=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(FilterValue, _App.Database.OLEDBConnection, ",", True).ToUpper, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "")
                         Case Else
                             sSpezRangeCondition = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "UserName", "tblUser", "GUID_User=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(FilterValue, _App.Database.OLEDBConnection, ",", True), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "")
                     End Select
                     If sSpezRangeCondition.Trim <> "" Then sSpezRangeCondition = "Besitzer: " & sSpezRangeCondition Else sSpezRangeCondition = "GUID_User: " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(FilterValue)
                     Select Case _App.Database.DBMS
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             sFilter = "UPPER(tblDaten.GUID_User)=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(FilterValue, _App.Database.OLEDBConnection, ",", True).ToUpper
                         Case Else
                             sFilter = "tblDaten.GUID_User=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(FilterValue, _App.Database.OLEDBConnection, ",", True)
                     End Select
                 Case eFilterModus.GUID_Creator
                     Select Case _App.Database.DBMS
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             sSpezRangeCondition = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "UserName", "tblUser", "UPPER(GUID_User)=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(FilterValue, _App.Database.OLEDBConnection, ",", True).ToUpper, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "")
                         Case Else
                             sSpezRangeCondition = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "UserName", "tblUser", "GUID_User=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(FilterValue, _App.Database.OLEDBConnection, ",", True), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "")
                     End Select
                     If sSpezRangeCondition.Trim <> "" Then sSpezRangeCondition = "Ersteller: " & sSpezRangeCondition Else sSpezRangeCondition = "GUID_Creator: " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(FilterValue)
                     Select Case _App.Database.DBMS
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             sFilter = "UPPER(tblDaten.GUID_Creator)=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(FilterValue, _App.Database.OLEDBConnection, ",", True).ToUpper
                         Case Else
                             sFilter = "tblDaten.GUID_Creator=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(FilterValue, _App.Database.OLEDBConnection, ",", True)
@@ -594,7 +594,7 @@ Partial Public Class clsBeobachtungenList
                         sSpezRangeCondition = "BNatschG: ohne Schutzstatus"
                     ElseIf FilterValue.Contains("','") Then
                         Select Case _App.Database.DBMS
-                            Case eDBMS.Oracle, eDBMS.PostgreSQL
+                            Case eDBMS.eOracle, eDBMS.ePostGreSQL
                                 sFilter = "tblDaten.ID_Art IN (SELECT ID_Art FROM tblArten WHERE UPPER(BNatschG) IN (" & FilterValue.Trim.ToUpper & "))"
                             Case Else
                                 sFilter = "tblDaten.ID_Art IN (SELECT ID_Art FROM tblArten WHERE BNatschG IN (" & FilterValue.Trim & "))"
@@ -602,7 +602,7 @@ Partial Public Class clsBeobachtungenList
                         sSpezRangeCondition = "BNatschG: " & FilterValue.Trim.Replace("'", "")
                     Else
                         Select Case _App.Database.DBMS
-                            Case eDBMS.Oracle, eDBMS.PostgreSQL
+                            Case eDBMS.eOracle, eDBMS.ePostGreSQL
                                 sFilter = "tblDaten.ID_Art IN (SELECT ID_Art FROM tblArten WHERE UPPER(BNatschG) LIKE UPPER('%" & FilterValue.Trim.Replace("'", "''") & "%'))"
                             Case Else
                                 sFilter = "tblDaten.ID_Art IN (SELECT ID_Art FROM tblArten WHERE BNatschG LIKE '%" & FilterValue.Trim.Replace("'", "''") & "%')"
@@ -625,7 +625,7 @@ Partial Public Class clsBeobachtungenList
                     If FilterValue.Trim = "" Then Return "Kein gültiger Wert für das Feld Merkmal"
                     sSpezRangeCondition = "Merkmal: " & FilterValue.Trim
                     Select Case _App.Database.DBMS
-                        Case eDBMS.Oracle, eDBMS.PostgreSQL
+                        Case eDBMS.eOracle, eDBMS.ePostGreSQL
                             sFilter = "UPPER(tblDaten.Merkmal) LIKE UPPER('%" & FilterValue.Trim.Replace("'", "''") & "%')"
                         Case Else
                             sFilter = "tblDaten.Merkmal LIKE '%" & FilterValue.Trim.Replace("'", "''") & "%'"
@@ -634,7 +634,7 @@ Partial Public Class clsBeobachtungenList
                     If FilterValue.Trim = "" Then Return "Kein gültiger Wert für das Feld Ringnummer"
                     sSpezRangeCondition = "Ringnummer: " & FilterValue.Trim
                     Select Case _App.Database.DBMS
-                        Case eDBMS.Oracle, eDBMS.PostgreSQL
+                        Case eDBMS.eOracle, eDBMS.ePostGreSQL
                             sFilter = "UPPER(tblDaten.Ringnummer) LIKE UPPER('%" & FilterValue.Trim.Replace("'", "''") & "%')"
                         Case Else
                             sFilter = "tblDaten.Ringnummer LIKE '%" & FilterValue.Trim.Replace("'", "''") & "%'"
@@ -652,7 +652,7 @@ Partial Public Class clsBeobachtungenList
                         sSpezRangeCondition = "Natura2000: ohne Schutzstatus"
                     ElseIf FilterValue.Contains("','") Then
                         Select Case _App.Database.DBMS
-                            Case eDBMS.Oracle, eDBMS.PostgreSQL
+                            Case eDBMS.eOracle, eDBMS.ePostGreSQL
                                 sFilter = "tblDaten.ID_Art IN (SELECT ID_Art FROM tblArten WHERE UPPER(FFH) IN (" & FilterValue.Trim.ToUpper & "))"
                             Case Else
                                 sFilter = "tblDaten.ID_Art IN (SELECT ID_Art FROM tblArten WHERE FFH IN (" & FilterValue.Trim & "))"
@@ -660,7 +660,7 @@ Partial Public Class clsBeobachtungenList
                         sSpezRangeCondition = "Natura2000: " & FilterValue.Trim.Replace("'", "")
                     Else
                         Select Case _App.Database.DBMS
-                            Case eDBMS.Oracle, eDBMS.PostgreSQL
+                            Case eDBMS.eOracle, eDBMS.ePostGreSQL
                                 sFilter = "tblDaten.ID_Art IN (SELECT ID_Art FROM tblArten WHERE UPPER(FFH) LIKE UPPER('%" & FilterValue.Trim.Replace("'", "''") & "%'))"
                             Case Else
                                 sFilter = "tblDaten.ID_Art IN (SELECT ID_Art FROM tblArten WHERE FFH LIKE '%" & FilterValue.Trim.Replace("'", "''") & "%')"
@@ -671,7 +671,7 @@ Partial Public Class clsBeobachtungenList
                     If FilterValue.Trim = "" Then Return "Kein gültiger Wert für das Feld Quelle"
                     sSpezRangeCondition = "Quelle: " & FilterValue.Trim
                     Select Case _App.Database.DBMS
-                        Case eDBMS.Oracle, eDBMS.PostgreSQL
+                        Case eDBMS.eOracle, eDBMS.ePostGreSQL
                             sFilter = "UPPER(tblDaten.Quelle) LIKE UPPER('%" & FilterValue.Trim.Replace("'", "''") & "%')"
                         Case Else
                             sFilter = "tblDaten.Quelle LIKE '%" & FilterValue.Trim.Replace("'", "''") & "%'"
@@ -683,7 +683,7 @@ Partial Public Class clsBeobachtungenList
                         sSpezRangeCondition = "Rote Liste " & GetBundeslandName(_App.System.Bundesland) & ": ohne Schutzstatus"
                     ElseIf FilterValue.Contains("','") Then
                         Select Case _App.Database.DBMS
-                            Case eDBMS.Oracle, eDBMS.PostgreSQL
+                            Case eDBMS.eOracle, eDBMS.ePostGreSQL
                                 sFilter = "tblDaten.ID_Art IN (SELECT ID_Art FROM tblArten WHERE UPPER(RL" & _App.System.Bundesland & ") IN (" & FilterValue.Trim.ToUpper & "))"
                             Case Else
                                 sFilter = "tblDaten.ID_Art IN (SELECT ID_Art FROM tblArten WHERE RL" & _App.System.Bundesland & " IN (" & FilterValue.Trim & "))"
@@ -691,7 +691,7 @@ Partial Public Class clsBeobachtungenList
                         sSpezRangeCondition = "Rote Liste " & GetBundeslandName(_App.System.Bundesland) & ": " & FilterValue.Trim.Replace("'", "")
                     Else
                         Select Case _App.Database.DBMS
-                            Case eDBMS.Oracle, eDBMS.PostgreSQL
+                            Case eDBMS.eOracle, eDBMS.ePostGreSQL
                                 sFilter = "tblDaten.ID_Art IN (SELECT ID_Art FROM tblArten WHERE UPPER(RL" & _App.System.Bundesland & ") LIKE UPPER('%" & FilterValue.Trim.Replace("'", "''") & "%'))"
                             Case Else
                                 sFilter = "tblDaten.ID_Art IN (SELECT ID_Art FROM tblArten WHERE RL" & _App.System.Bundesland & " LIKE '%" & FilterValue.Trim.Replace("'", "''") & "%')"
@@ -705,7 +705,7 @@ Partial Public Class clsBeobachtungenList
                         sSpezRangeCondition = "Rote Liste Deutschland: ohne Schutzstatus"
                     ElseIf FilterValue.Contains("','") Then
                         Select Case _App.Database.DBMS
-                            Case eDBMS.Oracle, eDBMS.PostgreSQL
+                            Case eDBMS.eOracle, eDBMS.ePostGreSQL
                                 sFilter = "tblDaten.ID_Art IN (SELECT ID_Art FROM tblArten WHERE UPPER(RL20016) IN (" & FilterValue.Trim.ToUpper & "))"
                             Case Else
                                 sFilter = "tblDaten.ID_Art IN (SELECT ID_Art FROM tblArten WHERE RL20016 IN (" & FilterValue.Trim & "))"
@@ -713,7 +713,7 @@ Partial Public Class clsBeobachtungenList
                         sSpezRangeCondition = "Rote Liste Deutschland: " & FilterValue.Trim.Replace("'", "")
                     Else
                         Select Case _App.Database.DBMS
-                            Case eDBMS.Oracle, eDBMS.PostgreSQL
+                            Case eDBMS.eOracle, eDBMS.ePostGreSQL
                                 sFilter = "tblDaten.ID_Art IN (SELECT ID_Art FROM tblArten WHERE UPPER(RL20016) LIKE UPPER('%" & FilterValue.Trim.Replace("'", "''") & "%'))"
                             Case Else
                                 sFilter = "tblDaten.ID_Art IN (SELECT ID_Art FROM tblArten WHERE RL20016 LIKE '%" & FilterValue.Trim.Replace("'", "''") & "%')"

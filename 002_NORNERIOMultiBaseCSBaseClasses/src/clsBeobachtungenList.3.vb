@@ -7,23 +7,6 @@ Partial Public Class clsBeobachtungenList
 
 #Region "Member"
 
-    ''' <summary>
-    ''' Gibt an, ob beim Zugriff auf SQL-Daten die Benutzerrechte (bspw. Projektzugehörigkeit) berücksichtigt werden sollen
-    ''' </summary>
-    Public Property DisableUserSQL As Boolean
-    ''' <summary>
-    ''' Gibt an, ob nur nach Fund "wahr" gefiltert werden soll!
-    ''' </summary>
-    Public Property NoFalse As Boolean
-    ''' <summary>
-    ''' Gibt an, ob NUR nicht-interne Daten abgefragt werden soll
-    ''' </summary>
-    Public Property NoIntern As Boolean
-    ''' <summary>
-    ''' Gibt an, ob NUR gesperrte Daten abgefragt werden sollen
-    ''' </summary>
-    Public Property OnlyProtected As Boolean
-    Public ReadOnly Property FilterModus As eFilterModus
 
 #End Region 'Member
 

@@ -464,7 +464,7 @@ Partial Public Class clsBeobachtungenList
 
             ' Access and CompactMDB databases get none of the joined lookups, subquery counts
             ' or reference-list columns below.
-            Case eDBMS.Access, eDBMS.CompactMDB
+            Case eDBMS.eAccess, eDBMS.CompactMDB
                 'Nichts
             Case Else
                 AddField("Altersdefinition", "tblAlter.Altersdefinition", "") 'Altersdefinition

@@ -178,13 +178,13 @@ Partial Public Class clsBeobachtungenList
 
 				Select Case _App.Database.DBMS
 					' Access and SQL Server CE get no column for free-text detail items.
-					Case StdBase.Enums.eDBMS.Access, StdBase.Enums.eDBMS.SQLServerCE
+					Case StdBase.Enums.eDBMS.eAccess, StdBase.Enums.eDBMS.eSQLServerCompact
 						Continue For
-					Case StdBase.Enums.eDBMS.MySQL
+					Case StdBase.Enums.eDBMS.eMySQL
 						' The match ignores case on MySQL and PostgreSQL. Single quotes in the
 						' item are doubled so it stays a valid string literal.
 						sql = "(SELECT Wert FROM tblDetails WHERE tblDetails.GUID_Daten=tblDaten.GUID_Daten AND UPPER(tblDetails.UserItem)=UPPER('" & wsR("UserItem").ToString.Replace("'", "''") & "'))"
-					Case StdBase.Enums.eDBMS.PostgreSQL
+					Case StdBase.Enums.eDBMS.ePostGreSQL
 						sql = "(SELECT Wert FROM tblDetails WHERE tblDetails.GUID_Daten=tblDaten.GUID_Daten AND UPPER(tblDetails.UserItem)=UPPER('" & wsR("UserItem").ToString.Replace("'", "''") & "'))"
 					Case Else
 						' Every other system compares the item exactly.
@@ -195,7 +195,7 @@ Partial Public Class clsBeobachtungenList
 				' shortens it or makes it unique.
 				wsNewUserItem = "DET_" & wsR("UserItem")
 				Select Case _App.Database.DBMS
-					Case StdBase.Enums.eDBMS.MySQL
+					Case StdBase.Enums.eDBMS.eMySQL
 						' MySQL gets column names of at most 30 characters here, so long user
 						' items are cut. For example, "DET_" plus a 40-character item is cut to
 						' its first 30 characters.

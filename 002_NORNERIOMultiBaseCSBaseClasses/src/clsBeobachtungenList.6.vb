@@ -25,7 +25,7 @@ Partial Public Class clsBeobachtungenList
             objAS = Me._App.NetObjects.Access.DBMS(Me._App.Database.OLEDBConnection)
 
             Select Case objAS
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess
                     'WHERE MUSS in Klammern  
                     'geht nur mit dieser Anzahl von Klammern .... sind aber sinnlose Klammern nur wegen Access ....
                     'ist aber noch kritisch! hier werden auch Bedingungen dazugemixt, die später im FilterMode hinzugefügt werden!!
@@ -112,7 +112,7 @@ Partial Public Class clsBeobachtungenList
         ' The optional joins below carry no SlashEnd, since they are only built outside
         ' Access. Moving any of them into Access mode would need matching parentheses in
         ' Slash.
-        If Not Me._App.Database.DBMS = Enums.eDBMS.Access Then
+        If Not Me._App.Database.DBMS = Enums.eDBMS.eAccess Then
             ' The ID_UF=3 condition sits in the ON clause. That way it limits which detail
             ' rows are matched without turning the outer join into an inner one.
             strSQL.Append(SlashEnd & "LEFT OUTER JOIN tblDetails TabDummyArt ON tblDaten.GUID_Daten=TabDummyArt.GUID_Daten AND TabDummyArt.ID_UF=3 ")
@@ -212,7 +212,7 @@ Partial Public Class clsBeobachtungenList
             End If
             'Taxonomie
         End If
-        If Not Me._App.Database.DBMS = Enums.eDBMS.Access Then
+        If Not Me._App.Database.DBMS = Enums.eDBMS.eAccess Then
 
             '###NEU ab 4.9.6.06#############'-------------------------------------------------------------------------
             If CBool(Me.IsFieldInclude("Koerperseite")) Then
@@ -308,7 +308,7 @@ Partial Public Class clsBeobachtungenList
             End If
 
         End If
-        If Not Me._App.Database.DBMS = Enums.eDBMS.Access Then
+        If Not Me._App.Database.DBMS = Enums.eDBMS.eAccess Then
             ' Joined whenever this block runs, because the Sonderkennzeichen joins below read
             ' its columns. They must stay after this line.
             strSQL.Append("LEFT OUTER JOIN tblRingnummerAlias ON tblDaten.GUID_Daten=tblRingnummerAlias.GUID_Daten AND ID_AliasTyp=523 ")
@@ -323,10 +323,10 @@ Partial Public Class clsBeobachtungenList
 
         ' Filter tables are joined only for these four products. For any other product they
         ' are left out.
-        If Me._App.Database.DBMS = Enums.eDBMS.Oracle OrElse
+        If Me._App.Database.DBMS = Enums.eDBMS.eOracle OrElse
            Me._App.Database.DBMS = Enums.eDBMS.OleDB OrElse
-           Me._App.Database.DBMS = Enums.eDBMS.MySQL OrElse
-           Me._App.Database.DBMS = Enums.eDBMS.SQL_Server _
+           Me._App.Database.DBMS = Enums.eDBMS.eMySQL OrElse
+           Me._App.Database.DBMS = Enums.eDBMS.eSQLServer _
            Then
             ' A blank or whitespace-only name skips the join. Otherwise the name is put into
             ' the SQL as given, both as the table and as the column qualifier.
@@ -344,7 +344,7 @@ Partial Public Class clsBeobachtungenList
             objAS = Me._App.NetObjects.Access.DBMS(Me._App.Database.OLEDBConnection)
 
             Select Case objAS
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess
 
                     ' This runs after every append, so every join built above becomes LEFT
                     ' JOIN. It must stay the last step before returning.

@@ -34,7 +34,7 @@ Partial Public Class clsBeobachtungenList
 		strFieldsSQL = ""
 		FieldsSQL = New Text.StringBuilder
 		Select Case _App.Database.DBMS
-			Case Enums.eDBMS.MSAccess, Enums.eDBMS.MSSQL, Enums.eDBMS.MSAzureSQL, Enums.eDBMS.SQLite, Enums.eDBMS.MSAccessMDW, Enums.eDBMS.ODBC
+			Case Enums.eDBMS.eAccess, Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLite, Enums.eDBMS.eAccess, Enums.eDBMS.ODBC
 				strLeft = "["
 				strRight = "]"
 			Case Else
@@ -64,7 +64,7 @@ Partial Public Class clsBeobachtungenList
 		FieldsSQL.Append(", TabNichtKartiert.Art_deutsch AS " & strLeft & "Art_deutsch_NKartiert" & strRight)
 		FieldsSQL.Append(", TabNichtKartiert.Autor AS " & strLeft & "Autor_NKartiert" & strRight)
 		Select Case _App.Database.DBMS
-			Case Enums.eDBMS.MSAccess
+			Case Enums.eDBMS.eAccess
 			Case Else
 				' Für alle anderen müssen wir die Relation erst noch erstellen, da unser "SQL-Dummy" nicht funktioniert ....
 				FieldsSQL.Append(", TabDummyArt.Wert AS " & strLeft & "DummyArt" & strRight)
@@ -90,7 +90,7 @@ Partial Public Class clsBeobachtungenList
 				Case "Flag_Filter".ToLower
 					' Zuerst prüfen ob wir überhaupt einen Flag_Filter verwenden ....
 					Select Case _App.Database.DBMS
-						Case Enums.eDBMS.MSAccess, Enums.eDBMS.MSAccessMDW, Enums.eDBMS.MSSQL, Enums.eDBMS.MSAzureSQL, Enums.eDBMS.SQLite, Enums.eDBMS.MySQL
+						Case Enums.eDBMS.eAccess, Enums.eDBMS.eAccess, Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLite, Enums.eDBMS.eMySQL
 							If _App.Database.FilterTable.Trim = "" Then
 								' Es wird keine FilterTable verwendet ....
 								FieldsSQL.Append(", " & _App.Database.Schema & "tblDaten.Flag_Filter AS " & strLeft & "Flag_Filter" & strRight)
@@ -103,7 +103,7 @@ Partial Public Class clsBeobachtungenList
 					End Select
 				Case "Flag_Filter_Ort".ToLower
 					Select Case _App.Database.DBMS
-						Case Enums.eDBMS.MSAccess, Enums.eDBMS.MSAccessMDW, Enums.eDBMS.MSSQL, Enums.eDBMS.MSAzureSQL, Enums.eDBMS.SQLite, Enums.eDBMS.MySQL
+						Case Enums.eDBMS.eAccess, Enums.eDBMS.eAccess, Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLite, Enums.eDBMS.eMySQL
 							' Without a location filter table, no Flag_Filter_Ort column is
 							' produced.
 							If _App.Database.FilterTableOrte.Trim = "" Then

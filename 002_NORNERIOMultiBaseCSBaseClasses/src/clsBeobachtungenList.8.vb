@@ -34,8 +34,8 @@ Partial Public Class clsBeobachtungenList
     ' and limited from outside at the end.
     If ListCount > 0 Then
       Select Case _App.Database.DBMS
-        Case eDBMS.SQLServer
-        Case eDBMS.Oracle
+        Case eDBMS.eSQLServer
+        Case eDBMS.eOracle
           sb.Append("SELECT * FROM (")
       End Select
     End If
@@ -44,11 +44,11 @@ Partial Public Class clsBeobachtungenList
 
     If ListCount > 0 Then
       Select Case _App.Database.DBMS
-        Case eDBMS.Access, eDBMS.SQLServer
+        Case eDBMS.eAccess, eDBMS.eSQLServer
           sb.Append("TOP " & ListCount & " ")
-        Case eDBMS.SqlServerCE
+        Case eDBMS.eSQLServerCompact
           sb.Append("TOP (" & ListCount & ") ")
-        Case eDBMS.POSTGRESQL
+        Case eDBMS.ePostGreSQL
       End Select
     End If
 
@@ -64,9 +64,9 @@ Partial Public Class clsBeobachtungenList
 
     If ListCount > 0 Then
       Select Case _App.Database.DBMS
-        Case eDBMS.MySQL
+        Case eDBMS.eMySQL
           sb.Append(" LIMIT " & ListCount)
-        Case eDBMS.Oracle
+        Case eDBMS.eOracle
           ' ROWNUM counts from 1, so a ListCount of 100 gives "ROWNUM < 101" and returns rows 1
           ' to 100 of the sorted result.
           sb.Append(") A WHERE ROWNUM < " & ListCount + 1)
@@ -275,13 +275,13 @@ Partial Public Class clsBeobachtungenList
       _Dataset.Tables(0).Columns.Remove("Autor_Negativ")
       _Dataset.Tables(0).Columns.Remove("Art_Deutsch_Negativ")
       'DummyArt wird in ACCESS als Ersatzfeld benötigt
-      If _App.Database.DBMS <> eDBMS.Access Then
+      If _App.Database.DBMS <> eDBMS.eAccess Then
         ' Outside Access, DummyArt stays only when the caller asked for it as a field.
         If Not IsFieldInclude("DummyArt") Then _Dataset.Tables(0).Columns.Remove("DummyArt")
       End If
 
       Select Case ClsGlobalFunctions.DBMS(_App.Database.OLEDBConnection)
-        Case eDBMS.Oracle
+        Case eDBMS.eOracle
           ' Im Papierkorb (PK) wurde bei Aktionen, vor der Programmversion 5.2.x, die aufgeführten Flag-Spalten, welche im PK als boolean vorliegen, im Papierkorb (PK) immer auf False und in der 
           ' aktiven TBL auf True gesetzt, sobald ein Datensatz aus dem PK wiederhergestellt wurde.
           ' Die Spalten "Flag_Filter" in der tbl "tblDaten" wurden durch Oracle falsch übertragen (als 'N' bzw. 'Y' statt 0 bzw. 1), da diese char 1 sind.
@@ -315,7 +315,7 @@ Partial Public Class clsBeobachtungenList
               _Dataset.Tables(0).Columns.Remove(CompColumnNameIntern)
             End If
           Next
-        Case eDBMS.PostgreSQL
+        Case eDBMS.ePostGreSQL
           ' Noch keine Erkenntnisse vorhanden
       End Select
 

@@ -47,13 +47,13 @@ Partial Public Class clsBeobachtungenList
 		WhereClause = " " & WhereClause & " "
 
 		Select Case _App.Database.DBMS
-			Case eDBMS.Access
+			Case eDBMS.eAccess
 				WhereClause = Replace(WhereClause, " Flag_Filter ".ToLower, " tblDaten.Flag_Filter ", , , CompareMethod.Text)
 				WhereClause = Replace(WhereClause, " Flag_Filter=".ToLower, " tblDaten.Flag_Filter=", , , CompareMethod.Text)
 				WhereClause = Replace(WhereClause, "(Flag_Filter ".ToLower, "(tblDaten.Flag_Filter ", , , CompareMethod.Text)
 				WhereClause = Replace(WhereClause, "(Flag_Filter=".ToLower, "(tblDaten.Flag_Filter=", , , CompareMethod.Text)
 
-			Case eDBMS.SQLite
+			Case eDBMS.eSQLite
 				WhereClause = Replace(WhereClause, " Flag_Filter ".ToLower, " [" & _App.Database.FilterTable & "].Flag_Filter ", , , CompareMethod.Text)
 				WhereClause = Replace(WhereClause, " Flag_Filter=".ToLower, " [" & _App.Database.FilterTable & "].Flag_Filter=", , , CompareMethod.Text)
 				WhereClause = Replace(WhereClause, " Flag_Filter_Ort ".ToLower, " [" & _App.Database.FilterTableOrte & "].Flag_Filter ", , , CompareMethod.Text)
@@ -64,7 +64,7 @@ Partial Public Class clsBeobachtungenList
 				WhereClause = Replace(WhereClause, "(Flag_Filter_Ort ".ToLower, "([" & _App.Database.FilterTableOrte & "].Flag_Filter ", , , CompareMethod.Text)
 				WhereClause = Replace(WhereClause, "(Flag_Filter_Ort=".ToLower, "([" & _App.Database.FilterTableOrte & "].Flag_Filter=", , , CompareMethod.Text)
 
-			Case eDBMS.PostgreSQL, eDBMS.MySQL
+			Case eDBMS.ePostGreSQL, eDBMS.eMySQL
 				WhereClause = Replace(WhereClause, " Flag_Filter ".ToLower, " " & _App.Database.FilterTable & ".Flag_Filter ", , , CompareMethod.Text)
 				WhereClause = Replace(WhereClause, " Flag_Filter=".ToLower, " " & _App.Database.FilterTable & ".Flag_Filter=", , , CompareMethod.Text)
 				WhereClause = Replace(WhereClause, " Flag_Filter_Ort ".ToLower, " " & _App.Database.FilterTableOrte & ".Flag_Filter ", , , CompareMethod.Text)
@@ -320,7 +320,7 @@ Partial Public Class clsBeobachtungenList
 		Catch ex As Exception
 
 			'Mit Fehlermeldung abbrechen...
-			sExceptionSQL = clsGlobalFunctions.GetExceptionSQL(ex)
+			sExceptionSQL = Standard.Components.clsGlobalFunctions.GetExceptionSQL(ex)
 			Return _App.NetObjects.Access.TranslateOracleError(ex.Message)
 
 		End Try

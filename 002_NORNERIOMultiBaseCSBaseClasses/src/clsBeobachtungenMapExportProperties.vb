@@ -201,8 +201,8 @@ Public Partial Class clsBeobachtungenMapExportProperties
       ' The flag starts True.
       If _LoadInProgress Then Exit Sub
 
-      _Reg.Save34uFormSetting(cAppTitle, cRegistryName, "Font_Text", clsGlobalFunctions.GetStringFromFont(_Font_Text))
-      _Reg.Save34uFormSetting(cAppTitle, cRegistryName, "Font_Legende", clsGlobalFunctions.GetStringFromFont(_Font_Legende))
+      _Reg.Save34uFormSetting(cAppTitle, cRegistryName, "Font_Text", Standard.Components.clsGlobalFunctions.GetStringFromFont(_Font_Text))
+      _Reg.Save34uFormSetting(cAppTitle, cRegistryName, "Font_Legende", Standard.Components.clsGlobalFunctions.GetStringFromFont(_Font_Legende))
       ' Stored as a signed ARGB integer, so Color.Black is saved as -16777216 and the alpha
       ' channel is kept.
       _Reg.Save34uFormSetting(cAppTitle, cRegistryName, "FontColor_Text", _FontColor_Text.ToArgb)

@@ -1135,10 +1135,10 @@ DesignOnly(False), _
             _IconSize_Export = _Reg.Get34uFormSetting(cAppTitle, cRegistryName, "IconSize_Export", CStr(12))
             _IconSize = CType(_Reg.Get34uFormSetting(cAppTitle, cRegistryName, "IconSize", CStr(12)), eFundpunkteSize)
 
-            _Font = clsGlobalFunctions.GetFontFromString(_Reg.Get34uFormSetting(cAppTitle, cRegistryName, "Font", New Drawing.Font("Arial", 12, Drawing.FontStyle.Regular, Drawing.GraphicsUnit.Pixel).ToString))
+            _Font = Standard.Components.clsGlobalFunctions.GetFontFromString(_Reg.Get34uFormSetting(cAppTitle, cRegistryName, "Font", New Drawing.Font("Arial", 12, Drawing.FontStyle.Regular, Drawing.GraphicsUnit.Pixel).ToString))
             ' The fallback export font is 40 pixels, unlike the 12-pixel field initializer. A
             ' fresh installation therefore exports with the larger font.
-            _Font_Export = clsGlobalFunctions.GetFontFromString(_Reg.Get34uFormSetting(cAppTitle, cRegistryName, "Font_Export", New Drawing.Font("Arial", 40, Drawing.FontStyle.Regular, Drawing.GraphicsUnit.Pixel).ToString))
+            _Font_Export = Standard.Components.clsGlobalFunctions.GetFontFromString(_Reg.Get34uFormSetting(cAppTitle, cRegistryName, "Font_Export", New Drawing.Font("Arial", 40, Drawing.FontStyle.Regular, Drawing.GraphicsUnit.Pixel).ToString))
             ' The colour is stored as its signed ARGB integer in text form.
             _FontColor = Drawing.Color.FromArgb(_Reg.Get34uFormSetting(cAppTitle, cRegistryName, "FontColor", Drawing.Color.Black.ToArgb.ToString))
 
@@ -1204,8 +1204,8 @@ DesignOnly(False), _
             _Reg.Save34uFormSetting(cAppTitle, cRegistryName, "IconSize", CStr(CType(_IconSize, Integer)))
             _Reg.Save34uFormSetting(cAppTitle, cRegistryName, "IconSize_Export", CStr(_IconSize_Export))
 
-            _Reg.Save34uFormSetting(cAppTitle, cRegistryName, "Font", clsGlobalFunctions.GetStringFromFont(_Font))
-            _Reg.Save34uFormSetting(cAppTitle, cRegistryName, "Font_Export", clsGlobalFunctions.GetStringFromFont(_Font_Export))
+            _Reg.Save34uFormSetting(cAppTitle, cRegistryName, "Font", Standard.Components.clsGlobalFunctions.GetStringFromFont(_Font))
+            _Reg.Save34uFormSetting(cAppTitle, cRegistryName, "Font_Export", Standard.Components.clsGlobalFunctions.GetStringFromFont(_Font_Export))
             _Reg.Save34uFormSetting(cAppTitle, cRegistryName, "FontColor", CStr(_FontColor.ToArgb))
 
             _Reg.Save34uFormSetting(cAppTitle, cRegistryName, "Icon", CStr(CType(_Icon, Integer)))
@@ -1271,9 +1271,9 @@ DesignOnly(False), _
                                     Do While .MoveToNextAttribute()
                                         Select Case .Name.Trim.ToLower
                                             Case "Font".Trim.ToLower
-                                                _Font = clsGlobalFunctions.GetFontFromString(.Value.Trim)
+                                                _Font = Standard.Components.clsGlobalFunctions.GetFontFromString(.Value.Trim)
                                             Case "Font_Export".Trim.ToLower
-                                                _Font_Export = clsGlobalFunctions.GetFontFromString(.Value.Trim)
+                                                _Font_Export = Standard.Components.clsGlobalFunctions.GetFontFromString(.Value.Trim)
                                             Case "FontColor".Trim.ToLower
                                                 If IsNumeric(.Value.Trim) Then _FontColor = Drawing.Color.FromArgb(CInt(.Value.Trim))
                                             Case "Genauigkeit".Trim.ToLower
@@ -1384,8 +1384,8 @@ DesignOnly(False), _
                 ' visibility and edition are not written to the file.
                 .WriteStartElement("BeobachtungMapLayerProperties")
 
-                .WriteAttributeString("Font", clsGlobalFunctions.GetStringFromFont(_Font))
-                .WriteAttributeString("Font_Export", clsGlobalFunctions.GetStringFromFont(_Font_Export))
+                .WriteAttributeString("Font", Standard.Components.clsGlobalFunctions.GetStringFromFont(_Font))
+                .WriteAttributeString("Font_Export", Standard.Components.clsGlobalFunctions.GetStringFromFont(_Font_Export))
                 .WriteAttributeString("FontColor", CStr(_FontColor.ToArgb))
                 .WriteAttributeString("Genauigkeit", CStr(CType(_Genauigkeit, Integer)))
                 .WriteAttributeString("Icon", CStr(CType(_Icon, Integer)))

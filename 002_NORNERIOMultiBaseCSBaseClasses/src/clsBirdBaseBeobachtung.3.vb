@@ -18,7 +18,7 @@ Partial Public Class clsBirdBaseBeobachtung
                 ' check is skipped.
                 If _GUID_Daten.Trim = "" Then
                     Select Case _App.Database.DBMS
-                        Case Enums.eDBMS.SqlServerCE32, Enums.eDBMS.SqlServerCE64, Enums.eDBMS.MySQL
+                        Case Enums.eDBMS.eSQLServerCompact, Enums.eDBMS.eSQLServerCompact, Enums.eDBMS.eMySQL
                             ' For SQL Server CE and MySQL, both sides are wrapped in UPPER so
                             ' the match ignores the case of the stored values. Single quotes
                             ' are doubled so a quote in a ring number stays inside the
@@ -51,7 +51,7 @@ Partial Public Class clsBirdBaseBeobachtung
             If _Beobachtung Is Nothing Then
                 _Beobachtung = New clsBeobachtung(_App, GUID_Daten)
             Else
-                If Not clsGlobalFunctions.GUID_Equal(_Beobachtung.GUID_Daten, GUID_Daten) Then _Beobachtung.GUID_Daten = GUID_Daten
+                If Not Standard.Components.clsGlobalFunctions.GUID_Equal(_Beobachtung.GUID_Daten, GUID_Daten) Then _Beobachtung.GUID_Daten = GUID_Daten
             End If
             Return _Beobachtung
         End Get
@@ -82,11 +82,11 @@ Partial Public Class clsBirdBaseBeobachtung
     ''' </summary>
     Public Property GUID_Daten() As String
         Get
-            Return clsGlobalFunctions.FormatGUID_Std(_GUID_Daten)
+            Return Standard.Components.clsGlobalFunctions.FormatGUID_Std(_GUID_Daten)
         End Get
         Set(ByVal Value As String)
-            If clsGlobalFunctions.GUID_Empty(Value) Then Value = ""
-            If clsGlobalFunctions.GUID_Equal(Value, GUID_Daten) Then Exit Property
+            If Standard.Components.clsGlobalFunctions.GUID_Empty(Value) Then Value = ""
+            If Standard.Components.clsGlobalFunctions.GUID_Equal(Value, GUID_Daten) Then Exit Property
             _GUID_Daten = Value
 
             _HasChanges = True
@@ -101,11 +101,11 @@ Partial Public Class clsBirdBaseBeobachtung
             ' nest lookup runs only once a data GUID exists.
             If GUID_Empty(GUID_Daten) Then Return ""
             If _GUID_Nest_IsSet Then
-                Return clsGlobalFunctions.FormatGUID_Std(_GUID_Nest)
+                Return Standard.Components.clsGlobalFunctions.FormatGUID_Std(_GUID_Nest)
             Else
                 _GUID_Nest = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Nest", "tblNestVerweise", "GUID_Daten=" & FormatGUID(GUID_Daten, _App.Database.OLEDBConnection), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction), "").ToString
                 _GUID_Nest_IsSet = True
-                Return clsGlobalFunctions.FormatGUID_Std(_GUID_Nest)
+                Return Standard.Components.clsGlobalFunctions.FormatGUID_Std(_GUID_Nest)
             End If
         End Get
         Set(value As String)
@@ -120,11 +120,11 @@ Partial Public Class clsBirdBaseBeobachtung
     Private _GUID_Daten_Insert As String = ""
     Public Property GUID_Daten_Insert() As String
         Get
-            Return clsGlobalFunctions.FormatGUID_Std(_GUID_Daten_Insert)
+            Return Standard.Components.clsGlobalFunctions.FormatGUID_Std(_GUID_Daten_Insert)
         End Get
         Set(ByVal Value As String)
-            If clsGlobalFunctions.GUID_Empty(Value) Then Value = ""
-            If clsGlobalFunctions.GUID_Equal(Value, GUID_Daten_Insert) Then Exit Property
+            If Standard.Components.clsGlobalFunctions.GUID_Empty(Value) Then Value = ""
+            If Standard.Components.clsGlobalFunctions.GUID_Equal(Value, GUID_Daten_Insert) Then Exit Property
             _GUID_Daten_Insert = Value
             _HasChanges = True
         End Set
@@ -136,11 +136,11 @@ Partial Public Class clsBirdBaseBeobachtung
     ''' </summary>
     Public Property GUID_Datenbankherkunft() As String
         Get
-            Return clsGlobalFunctions.FormatGUID_Std(_GUID_Datenbankherkunft)
+            Return Standard.Components.clsGlobalFunctions.FormatGUID_Std(_GUID_Datenbankherkunft)
         End Get
         Set(ByVal Value As String)
-            If clsGlobalFunctions.GUID_Empty(Value) Then Value = ""
-            If clsGlobalFunctions.GUID_Equal(Value, GUID_Datenbankherkunft) Then Exit Property
+            If Standard.Components.clsGlobalFunctions.GUID_Empty(Value) Then Value = ""
+            If Standard.Components.clsGlobalFunctions.GUID_Equal(Value, GUID_Datenbankherkunft) Then Exit Property
             _GUID_Datenbankherkunft = Value
             _HasChanges = True
         End Set
@@ -364,7 +364,7 @@ Partial Public Class clsBirdBaseBeobachtung
     Public ReadOnly Property GUID_Beobachter_Ring() As String
         Get
             If _GUID_Beobachter_Ring.Trim = "####" Then _GUID_Beobachter_Ring = GetGUID_BeobachterFromRing(Zentrale, Ringserie, Ringnummer)
-            Return clsGlobalFunctions.FormatGUID_Std(_GUID_Beobachter_Ring)
+            Return Standard.Components.clsGlobalFunctions.FormatGUID_Std(_GUID_Beobachter_Ring)
         End Get
     End Property
     ''' <summary>
@@ -412,11 +412,11 @@ Partial Public Class clsBirdBaseBeobachtung
     ''' </summary>
     Public Property GUID_Beobachter() As String
         Get
-            Return clsGlobalFunctions.FormatGUID_Std(_GUID_Beobachter)
+            Return Standard.Components.clsGlobalFunctions.FormatGUID_Std(_GUID_Beobachter)
         End Get
         Set(ByVal Value As String)
-            If clsGlobalFunctions.GUID_Empty(Value) Then Value = ""
-            If clsGlobalFunctions.GUID_Equal(Value, GUID_Beobachter) Then Exit Property
+            If Standard.Components.clsGlobalFunctions.GUID_Empty(Value) Then Value = ""
+            If Standard.Components.clsGlobalFunctions.GUID_Equal(Value, GUID_Beobachter) Then Exit Property
             _GUID_Beobachter = Value
 
             _HasChanges = True
@@ -432,11 +432,11 @@ Partial Public Class clsBirdBaseBeobachtung
     ''' </value>
     Public Property GUID_RingnummerAlias() As String
         Get
-            Return clsGlobalFunctions.FormatGUID_Std(_GUID_RingnummerAlias)
+            Return Standard.Components.clsGlobalFunctions.FormatGUID_Std(_GUID_RingnummerAlias)
         End Get
         Set(ByVal Value As String)
-            If clsGlobalFunctions.GUID_Empty(Value) Then Value = ""
-            If clsGlobalFunctions.GUID_Equal(Value, GUID_RingnummerAlias) Then Exit Property
+            If Standard.Components.clsGlobalFunctions.GUID_Empty(Value) Then Value = ""
+            If Standard.Components.clsGlobalFunctions.GUID_Equal(Value, GUID_RingnummerAlias) Then Exit Property
             _GUID_RingnummerAlias = Value
 
             _HasChangesSonderkennzeichen = True
@@ -452,11 +452,11 @@ Partial Public Class clsBirdBaseBeobachtung
     ''' </value>
     Public Property GUID_Herkunft() As String
         Get
-            Return clsGlobalFunctions.FormatGUID_Std(_GUID_Herkunft)
+            Return Standard.Components.clsGlobalFunctions.FormatGUID_Std(_GUID_Herkunft)
         End Get
         Set(ByVal Value As String)
-            If clsGlobalFunctions.GUID_Empty(Value) Then Value = ""
-            If clsGlobalFunctions.GUID_Equal(Value, GUID_Herkunft) Then Exit Property
+            If Standard.Components.clsGlobalFunctions.GUID_Empty(Value) Then Value = ""
+            If Standard.Components.clsGlobalFunctions.GUID_Equal(Value, GUID_Herkunft) Then Exit Property
             _GUID_Herkunft = Value
 
             _HasChanges = True
@@ -582,11 +582,11 @@ Partial Public Class clsBirdBaseBeobachtung
     ''' </summary>
     Public Property GUID_Ort() As String
         Get
-            Return clsGlobalFunctions.FormatGUID_Std(_GUID_Ort)
+            Return Standard.Components.clsGlobalFunctions.FormatGUID_Std(_GUID_Ort)
         End Get
         Set(ByVal Value As String)
-            If clsGlobalFunctions.GUID_Empty(Value) Then Value = ""
-            If clsGlobalFunctions.GUID_Equal(Value, GUID_Ort) Then Exit Property
+            If Standard.Components.clsGlobalFunctions.GUID_Empty(Value) Then Value = ""
+            If Standard.Components.clsGlobalFunctions.GUID_Equal(Value, GUID_Ort) Then Exit Property
             _GUID_Ort = Value
 
             _HasChanges = True

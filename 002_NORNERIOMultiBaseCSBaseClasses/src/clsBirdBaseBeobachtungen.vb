@@ -171,8 +171,8 @@ Public Class clsBirdBaseBeobachtungen
                 Return Beringung.ID_Art
             Else
                 For Each Akt As DataRow In _Wiederfunde
-                    If clsGlobalFunctions.NZ(Akt("ID_Art"), 0) > 0 Then
-                        Return clsGlobalFunctions.NZ(Akt("ID_Art"), 0)
+                    If Standard.Components.clsGlobalFunctions.NZ(Akt("ID_Art"), 0) > 0 Then
+                        Return Standard.Components.clsGlobalFunctions.NZ(Akt("ID_Art"), 0)
                     End If
                 Next
 
@@ -234,7 +234,7 @@ Public Class clsBirdBaseBeobachtungen
                 Return Beringung.ID_Geschlecht
             Else
                 For Each Zeile As DataRow In _Wiederfunde
-                    Akt = clsGlobalFunctions.NZ(Zeile("ID_Geschlecht"), 0)
+                    Akt = Standard.Components.clsGlobalFunctions.NZ(Zeile("ID_Geschlecht"), 0)
                     If Akt > 0 Then
                         Return Akt
                     End If
@@ -410,7 +410,7 @@ Public Class clsBirdBaseBeobachtungen
             If _Beringung Is Nothing Then
                 Return ""
             Else
-                Return clsGlobalFunctions.FormatGUID_Std(_Beringung.GUID_Daten)
+                Return Standard.Components.clsGlobalFunctions.FormatGUID_Std(_Beringung.GUID_Daten)
             End If
         End Get
     End Property
@@ -420,7 +420,7 @@ Public Class clsBirdBaseBeobachtungen
             If _Beringung Is Nothing Then
                 Return ""
             Else
-                Return clsGlobalFunctions.FormatGUID_Std(_Beringung.GUID_Ort)
+                Return Standard.Components.clsGlobalFunctions.FormatGUID_Std(_Beringung.GUID_Ort)
             End If
         End Get
     End Property
@@ -430,7 +430,7 @@ Public Class clsBirdBaseBeobachtungen
             If _Beringung Is Nothing Then
                 Return ""
             Else
-                Return clsGlobalFunctions.FormatGUID_Std(_Beringung.GUID_Beobachter)
+                Return Standard.Components.clsGlobalFunctions.FormatGUID_Std(_Beringung.GUID_Beobachter)
             End If
         End Get
     End Property
@@ -485,7 +485,7 @@ Public Class clsBirdBaseBeobachtungen
                 Return -1
             Else
                 For i As Integer = 0 To _Wiederfunde.Count - 1 Step 1
-                    If clsGlobalFunctions.GUID_Equal(GUID_Daten, clsGlobalFunctions.NZ(_Wiederfunde(i)("GUID_Daten"), "").ToString) = True Then
+                    If Standard.Components.clsGlobalFunctions.GUID_Equal(GUID_Daten, Standard.Components.clsGlobalFunctions.NZ(_Wiederfunde(i)("GUID_Daten"), "").ToString) = True Then
                         Return i
                     End If
                 Next
@@ -500,7 +500,7 @@ Public Class clsBirdBaseBeobachtungen
             If Index < 0 Or Index >= Wiederfunde_Count Then
                 Return ""
             Else
-                Return clsGlobalFunctions.FormatGUID_Std(clsGlobalFunctions.NZ(_Wiederfunde(Index)("GUID_Daten"), "").ToString)
+                Return Standard.Components.clsGlobalFunctions.FormatGUID_Std(Standard.Components.clsGlobalFunctions.NZ(_Wiederfunde(Index)("GUID_Daten"), "").ToString)
             End If
         End Get
     End Property
@@ -510,7 +510,7 @@ Public Class clsBirdBaseBeobachtungen
             If Index < 0 Or Index >= Wiederfunde_Count Then
                 Return ""
             Else
-                Return clsGlobalFunctions.FormatGUID_Std(clsGlobalFunctions.NZ(_Wiederfunde(Index)("GUID_Ort"), "").ToString)
+                Return Standard.Components.clsGlobalFunctions.FormatGUID_Std(Standard.Components.clsGlobalFunctions.NZ(_Wiederfunde(Index)("GUID_Ort"), "").ToString)
             End If
         End Get
     End Property
@@ -520,7 +520,7 @@ Public Class clsBirdBaseBeobachtungen
             If Index < 0 Or Index >= Wiederfunde_Count Then
                 Return ""
             Else
-                Return clsGlobalFunctions.FormatGUID_Std(clsGlobalFunctions.NZ(_Wiederfunde(Index)("GUID_Beobachter"), "").ToString)
+                Return Standard.Components.clsGlobalFunctions.FormatGUID_Std(Standard.Components.clsGlobalFunctions.NZ(_Wiederfunde(Index)("GUID_Beobachter"), "").ToString)
             End If
         End Get
     End Property
@@ -530,7 +530,7 @@ Public Class clsBirdBaseBeobachtungen
             If Index < 0 Or Index >= Wiederfunde_Count Then
                 Return 0
             Else
-                Return clsGlobalFunctions.NZ(_Wiederfunde(Index)("ID_Art"), 0)
+                Return Standard.Components.clsGlobalFunctions.NZ(_Wiederfunde(Index)("ID_Art"), 0)
             End If
         End Get
     End Property
@@ -544,7 +544,7 @@ Public Class clsBirdBaseBeobachtungen
             If Index < 0 Or Index >= Wiederfunde_Count Then
                 Return New NetTopologySuite.Geometries.Coordinate(0, 0)
             Else
-                Return New NetTopologySuite.Geometries.Coordinate(CDbl(clsGlobalFunctions.NZ(_Wiederfunde(Index)("xWGS84"), 0)), CDbl(clsGlobalFunctions.NZ(_Wiederfunde(Index)("yWGS84"), 0)))
+                Return New NetTopologySuite.Geometries.Coordinate(CDbl(Standard.Components.clsGlobalFunctions.NZ(_Wiederfunde(Index)("xWGS84"), 0)), CDbl(Standard.Components.clsGlobalFunctions.NZ(_Wiederfunde(Index)("yWGS84"), 0)))
             End If
         End Get
     End Property
@@ -560,7 +560,7 @@ Public Class clsBirdBaseBeobachtungen
             If Index < 0 Or Index >= Wiederfunde_Count Then
                 Return Nothing
             Else
-                GUID_Daten = clsGlobalFunctions.FormatGUID_Std(clsGlobalFunctions.NZ(_Wiederfunde(Index)("GUID_Daten"), "").ToString)
+                GUID_Daten = Standard.Components.clsGlobalFunctions.FormatGUID_Std(Standard.Components.clsGlobalFunctions.NZ(_Wiederfunde(Index)("GUID_Daten"), "").ToString)
 
                 Dim Daten As New clsBirdBaseBeobachtung(_App)
                 Daten.FromRow(_Wiederfunde(Index))
@@ -572,7 +572,7 @@ Public Class clsBirdBaseBeobachtungen
     Public ReadOnly Property Wiederfund_Beobachtung(ByVal GUID_Daten As String) As clsBirdBaseBeobachtung
         Get
             For i As Integer = 0 To Wiederfunde_Count - 1
-                If clsGlobalFunctions.GUID_Equal(Wiederfund_GUID_Daten(i), GUID_Daten) = True Then
+                If Standard.Components.clsGlobalFunctions.GUID_Equal(Wiederfund_GUID_Daten(i), GUID_Daten) = True Then
                     Return Wiederfund_Beobachtung(i)
                 End If
             Next
@@ -590,12 +590,12 @@ Public Class clsBirdBaseBeobachtungen
             Dim SB As New StringBuilder
 
             If HasBeringung = True Then
-                SB.Append(clsGlobalFunctions.FormatGUID(Beringung_GUID_Daten, _App.Database.OLEDBConnection, ",", True).ToString)
+                SB.Append(Standard.Components.clsGlobalFunctions.FormatGUID(Beringung_GUID_Daten, _App.Database.OLEDBConnection, ",", True).ToString)
             End If
 
             For Each Row As DataRow In _Wiederfunde
                 If SB.Length > 0 Then SB.Append(",")
-                SB.Append(clsGlobalFunctions.FormatGUID(clsGlobalFunctions.NZ(Row.Item("GUID_Daten"), "").ToString, _App.Database.OLEDBConnection, ",", True).ToString)
+                SB.Append(Standard.Components.clsGlobalFunctions.FormatGUID(Standard.Components.clsGlobalFunctions.NZ(Row.Item("GUID_Daten"), "").ToString, _App.Database.OLEDBConnection, ",", True).ToString)
             Next
 
             Return SB.ToString.Trim
@@ -718,7 +718,7 @@ Public Class clsBirdBaseBeobachtungen
         'Vorbereitung zum Anzeigen der Verweiszustände
         '#############################################################
         For i As Integer = _DatasetVerweise.Tables(0).Rows.Count - 1 To 0 Step -1
-            Akt = clsGlobalFunctions.NZ(_DatasetVerweise.Tables(0).Rows(i).Item("RingnummerTextDaten"), "")
+            Akt = Standard.Components.clsGlobalFunctions.NZ(_DatasetVerweise.Tables(0).Rows(i).Item("RingnummerTextDaten"), "")
             If Akt.Trim = "" Then
             Else
                 ' Rows for this ring itself are removed, compared trimmed and
@@ -733,7 +733,7 @@ Public Class clsBirdBaseBeobachtungen
 
             ' When both texts are set, the ring text of the link wins because it is written
             ' second.
-            Akt = clsGlobalFunctions.NZ(_DatasetVerweise.Tables(0).Rows(i).Item("RingnummerTextVerweise"), "")
+            Akt = Standard.Components.clsGlobalFunctions.NZ(_DatasetVerweise.Tables(0).Rows(i).Item("RingnummerTextVerweise"), "")
             If Akt.Trim = "" Then
             Else
                 If Akt.Trim.ToLower = RingnummerText(False).Trim.ToLower Then
@@ -746,7 +746,7 @@ Public Class clsBirdBaseBeobachtungen
 
             ' Labels are German whatever the language. Link types other than the four listed
             ' show "unbekannt".
-            Dim ID_VerweisTyp As Object = clsGlobalFunctions.NZ(_DatasetVerweise.Tables(0).Rows(i).Item("ID_VerweisTyp"), 0)
+            Dim ID_VerweisTyp As Object = Standard.Components.clsGlobalFunctions.NZ(_DatasetVerweise.Tables(0).Rows(i).Item("ID_VerweisTyp"), 0)
             Dim Flag As Boolean
 
             Flag = (ID_VerweisTyp = 515 OrElse ID_VerweisTyp = 516)
@@ -775,7 +775,7 @@ NextItem:
         ' Walking backwards keeps the last row in GUID_Daten order for each ring text. All
         ' rows with an empty ring text collapse into one.
         For i As Integer = _DatasetVerweiseShort.Tables(0).Rows.Count - 1 To 0 Step -1
-            Akt = clsGlobalFunctions.NZ(_DatasetVerweiseShort.Tables(0).Rows(i).Item("RingnummerText"), "")
+            Akt = Standard.Components.clsGlobalFunctions.NZ(_DatasetVerweiseShort.Tables(0).Rows(i).Item("RingnummerText"), "")
             If RingnummerListe.Contains(Akt) Then
                 _DatasetVerweiseShort.Tables(0).Rows.RemoveAt(i)
             Else
@@ -814,8 +814,8 @@ NextItem:
         'Vorbereitung zum Anzeigen der Umberingungen
         '###############################################
         For Each Row As DataRow In _DatasetAlias.Tables(0).Rows
-            Akt = clsGlobalFunctions.NZ(Row.Item("Alias_Ringnummer"), "")
-            Dim AliasTyp As eAliasTyp = clsGlobalFunctions.NZ(Row("ID_AliasTyp"), 0)
+            Akt = Standard.Components.clsGlobalFunctions.NZ(Row.Item("Alias_Ringnummer"), "")
+            Dim AliasTyp As eAliasTyp = Standard.Components.clsGlobalFunctions.NZ(Row("ID_AliasTyp"), 0)
 
             ' Replacement and additional-ring aliases are all kept even when a number repeats.
             ' A readable-number alias is kept only for the first time its number appears,
@@ -828,7 +828,7 @@ NextItem:
                     If RingnummerAlias.Contains(Akt) = False Then
                         RingnummerAlias.Add(Akt)
                     Else
-                        ListDel.Add(clsGlobalFunctions.NZ(Row.Item("GUID_RingnummerAlias"), "").ToString)
+                        ListDel.Add(Standard.Components.clsGlobalFunctions.NZ(Row.Item("GUID_RingnummerAlias"), "").ToString)
                     End If
             End Select
         Next
@@ -838,7 +838,7 @@ NextItem:
         ' GUID removes one row.
         For Each AktDel As String In ListDel
             For Each Row As DataRow In _DatasetAlias.Tables(0).Rows
-                If clsGlobalFunctions.GUID_Equal(clsGlobalFunctions.NZ(Row.Item("GUID_RingnummerAlias"), "").ToString, AktDel) = True Then
+                If Standard.Components.clsGlobalFunctions.GUID_Equal(Standard.Components.clsGlobalFunctions.NZ(Row.Item("GUID_RingnummerAlias"), "").ToString, AktDel) = True Then
                     _DatasetAlias.Tables(0).Rows.Remove(Row)
                     Exit For
                 End If
@@ -852,11 +852,11 @@ NextItem:
     ''' newly built one.
     ''' </summary>
     Public Function GetBeobachtung(GUID_Daten As String) As clsBirdBaseBeobachtung
-        If clsGlobalFunctions.GUID_Equal(Me.Beringung_GUID_Daten, GUID_Daten) = True Then
+        If Standard.Components.clsGlobalFunctions.GUID_Equal(Me.Beringung_GUID_Daten, GUID_Daten) = True Then
             Return Beringung
         Else
             For i As Integer = 0 To Wiederfunde_Count - 1 Step 1
-                If clsGlobalFunctions.GUID_Equal(Wiederfund_GUID_Daten(i), GUID_Daten) = True Then
+                If Standard.Components.clsGlobalFunctions.GUID_Equal(Wiederfund_GUID_Daten(i), GUID_Daten) = True Then
                     Return Wiederfund_Beobachtung(i)
                 End If
             Next
@@ -1048,13 +1048,13 @@ NextItem:
         '##########################################################
         For Each aktDaten As DataRow In DataSet.Tables(0).Rows
             'Wenn Sonderkennzeichen dann nur hinzufügen, falls auch ein Alias-Ring verwendet wurde
-            Select Case CInt(clsGlobalFunctions.NZ(aktDaten.Item("ID_Fundtyp"), 0))
+            Select Case CInt(Standard.Components.clsGlobalFunctions.NZ(aktDaten.Item("ID_Fundtyp"), 0))
                 Case 541
-                    If CType(clsGlobalFunctions.NZ(aktDaten.Item("ID_AliasTyp"), 0), Integer) = 0 Then Continue For
+                    If CType(Standard.Components.clsGlobalFunctions.NZ(aktDaten.Item("ID_AliasTyp"), 0), Integer) = 0 Then Continue For
             End Select
 
             'Ungültige Daten dürfen nicht angezeigt werden
-            Select Case CType(clsGlobalFunctions.NZ(aktDaten.Item("ID_Qualitaet"), 0), Integer)
+            Select Case CType(Standard.Components.clsGlobalFunctions.NZ(aktDaten.Item("ID_Qualitaet"), 0), Integer)
                 Case 1, 3
 
                 Case Else
@@ -1063,11 +1063,11 @@ NextItem:
                     Datum = Nothing
                     ' Rows without a valid date get an empty date column, and Nothing is
                     ' passed to the region lookup.
-                    If IsDate(clsGlobalFunctions.NZ(aktDaten.Item("Datum"), "")) = True Then Datum = CType(clsGlobalFunctions.NZ(aktDaten.Item("Datum"), ""), Date)
-                    Region = BirdBaseFunctions.GetOrtsRegionen(clsGlobalFunctions.NZ(aktDaten.Item("GUID_Ort"), "").ToString, Datum)
+                    If IsDate(Standard.Components.clsGlobalFunctions.NZ(aktDaten.Item("Datum"), "")) = True Then Datum = CType(Standard.Components.clsGlobalFunctions.NZ(aktDaten.Item("Datum"), ""), Date)
+                    Region = BirdBaseFunctions.GetOrtsRegionen(Standard.Components.clsGlobalFunctions.NZ(aktDaten.Item("GUID_Ort"), "").ToString, Datum)
 
                     With Akt
-                        If IsDate(clsGlobalFunctions.NZ(aktDaten.Item("Datum"), "")) = True Then .Item(Legend.ColumnName_Datum) = CType(clsGlobalFunctions.NZ(aktDaten.Item("Datum"), ""), Date).ToString("dd.MM.yyyy")
+                        If IsDate(Standard.Components.clsGlobalFunctions.NZ(aktDaten.Item("Datum"), "")) = True Then .Item(Legend.ColumnName_Datum) = CType(Standard.Components.clsGlobalFunctions.NZ(aktDaten.Item("Datum"), ""), Date).ToString("dd.MM.yyyy")
                         .Item(Legend.ColumnName_Land) = Region.LandKuerzel
                         _LegendeLebensgeschichte.AddItem(Legend.Legende_Landescode, Region.LandKuerzel, Region.Land)
 
@@ -1084,29 +1084,29 @@ NextItem:
                         ' Reset for each row so the ringing record's or the previous row's
                         ' value is not carried over.
                         Genauigkeit = False
-                        If CInt(clsGlobalFunctions.NZ(aktDaten.Item("ID_Toleranz"), 0)) > 1 Then Genauigkeit = True
+                        If CInt(Standard.Components.clsGlobalFunctions.NZ(aktDaten.Item("ID_Toleranz"), 0)) > 1 Then Genauigkeit = True
                         SB.Clear()
-                        Text = _App.NetObjects.GISFunctions.Dezimalgrad2GradString_Ex(CDbl(clsGlobalFunctions.NZ(aktDaten.Item("yWGS84"), "")), 4, True, Genauigkeit)
+                        Text = _App.NetObjects.GISFunctions.Dezimalgrad2GradString_Ex(CDbl(Standard.Components.clsGlobalFunctions.NZ(aktDaten.Item("yWGS84"), "")), 4, True, Genauigkeit)
                         SB.Append(Text.Replace("''", """"))
-                        Text = _App.NetObjects.GISFunctions.Dezimalgrad2GradString_Ex(CDbl(clsGlobalFunctions.NZ(aktDaten.Item("xWGS84"), "")), 4, False, Genauigkeit)
+                        Text = _App.NetObjects.GISFunctions.Dezimalgrad2GradString_Ex(CDbl(Standard.Components.clsGlobalFunctions.NZ(aktDaten.Item("xWGS84"), "")), 4, False, Genauigkeit)
                         SB.Append(vbNewLine & Text.Replace("''", """"))
                         .Item(Legend.ColumnName_Koordinaten) = SB.ToString
 
-                        .Item(Legend.ColumnName_Tagesdifferenz) = clsGlobalFunctions.NZ(aktDaten.Item("Tagesdifferenz"), "")
+                        .Item(Legend.ColumnName_Tagesdifferenz) = Standard.Components.clsGlobalFunctions.NZ(aktDaten.Item("Tagesdifferenz"), "")
                         ' Distances up to 500 leave both distance and direction empty, and 501
                         ' to 999 show 1. Larger values are divided by 1000 and rounded with
                         ' Math.Round's default to-even rule, so 1499 gives 1 and 2500 gives 2.
-                        If CInt(clsGlobalFunctions.NZ(aktDaten.Item("Flugstrecke"), 0)) > 500 Then
-                            Dim Akt_Flugstrecke As Integer = clsGlobalFunctions.NZ(aktDaten.Item("Flugstrecke"), 0)
+                        If CInt(Standard.Components.clsGlobalFunctions.NZ(aktDaten.Item("Flugstrecke"), 0)) > 500 Then
+                            Dim Akt_Flugstrecke As Integer = Standard.Components.clsGlobalFunctions.NZ(aktDaten.Item("Flugstrecke"), 0)
                             If Akt_Flugstrecke < 1000 Then
                                 .Item(Legend.ColumnName_Entfernung) = "1"
                             Else
-                                .Item(Legend.ColumnName_Entfernung) = Math.Round(CInt(clsGlobalFunctions.NZ(aktDaten.Item("Flugstrecke"), 0)) / 1000, 0)
+                                .Item(Legend.ColumnName_Entfernung) = Math.Round(CInt(Standard.Components.clsGlobalFunctions.NZ(aktDaten.Item("Flugstrecke"), 0)) / 1000, 0)
                             End If
-                            .Item(Legend.ColumnName_Richtung) = clsGlobalFunctions.NZ(aktDaten.Item("Flugrichtung"), "")
+                            .Item(Legend.ColumnName_Richtung) = Standard.Components.clsGlobalFunctions.NZ(aktDaten.Item("Flugrichtung"), "")
                         End If
 
-                        Select Case CInt(clsGlobalFunctions.NZ(aktDaten.Item("ID_Geschlecht"), 0))
+                        Select Case CInt(Standard.Components.clsGlobalFunctions.NZ(aktDaten.Item("ID_Geschlecht"), 0))
                             Case 1
                                 .Item(Legend.ColumnName_Geschlecht) = "M"
                             Case 2
@@ -1115,22 +1115,22 @@ NextItem:
 
                         ' The stars mark rows carrying these alias codes and are explained by
                         ' the Legende_Zusatzring and Legende_Umberingung texts.
-                        If CInt(clsGlobalFunctions.NZ(aktDaten.Item("ID_AliasTyp"), 0)) = 524 Then
+                        If CInt(Standard.Components.clsGlobalFunctions.NZ(aktDaten.Item("ID_AliasTyp"), 0)) = 524 Then
                             .Item(Legend.ColumnName_Zusatzring) = "*"
                         End If
 
-                        If CInt(clsGlobalFunctions.NZ(aktDaten.Item("ID_AliasTyp"), 0)) = 525 Then
+                        If CInt(Standard.Components.clsGlobalFunctions.NZ(aktDaten.Item("ID_AliasTyp"), 0)) = 525 Then
                             .Item(Legend.ColumnName_Umberingung) = "*"
                         End If
 
-                        .Item(Legend.ColumnName_Fundzustand) = _App.NetObjects.MemoryData.GetBirdBase(clsMemoryData.eMemoryDataType.Fundzustand, clsGlobalFunctions.NZ(aktDaten.Item("ID_Fundzustand"), 0))
-                        _LegendeLebensgeschichte.AddItem(Legend.Legende_Fundzustand, _App.NetObjects.MemoryData.GetBirdBase(clsMemoryData.eMemoryDataType.Fundzustand, clsGlobalFunctions.NZ(aktDaten.Item("ID_Fundzustand"), 0)), _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Fundzustand, CInt(clsGlobalFunctions.NZ(aktDaten.Item("ID_Fundzustand"), 0)), ID_Sprache))
+                        .Item(Legend.ColumnName_Fundzustand) = _App.NetObjects.MemoryData.GetBirdBase(clsMemoryData.eMemoryDataType.Fundzustand, Standard.Components.clsGlobalFunctions.NZ(aktDaten.Item("ID_Fundzustand"), 0))
+                        _LegendeLebensgeschichte.AddItem(Legend.Legende_Fundzustand, _App.NetObjects.MemoryData.GetBirdBase(clsMemoryData.eMemoryDataType.Fundzustand, Standard.Components.clsGlobalFunctions.NZ(aktDaten.Item("ID_Fundzustand"), 0)), _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Fundzustand, CInt(Standard.Components.clsGlobalFunctions.NZ(aktDaten.Item("ID_Fundzustand"), 0)), ID_Sprache))
                         ' RingnummerLeben was derived in FillDataset. The literal "K.A. " is
                         ' removed wherever it occurs.
-                        .Item(Legend.ColumnName_Ringnummer) = clsGlobalFunctions.NZ(aktDaten.Item("RingnummerLeben"), "").ToString.Replace("K.A. ", "")
-                        .Item(Legend.ColumnName_Vorgangsnummer) = clsGlobalFunctions.NZ(aktDaten.Item("Aktenzeichen"), "")
+                        .Item(Legend.ColumnName_Ringnummer) = Standard.Components.clsGlobalFunctions.NZ(aktDaten.Item("RingnummerLeben"), "").ToString.Replace("K.A. ", "")
+                        .Item(Legend.ColumnName_Vorgangsnummer) = Standard.Components.clsGlobalFunctions.NZ(aktDaten.Item("Aktenzeichen"), "")
 
-                        _LegendeLebensgeschichte.AddItem(Legend.Legende_Zentrale, clsGlobalFunctions.NZ(aktDaten.Item("Zentrale"), ""), _App.NetObjects.BirdBaseZentralen(clsGlobalFunctions.NZ(aktDaten.Item("Zentrale"), "")).Name)
+                        _LegendeLebensgeschichte.AddItem(Legend.Legende_Zentrale, Standard.Components.clsGlobalFunctions.NZ(aktDaten.Item("Zentrale"), ""), _App.NetObjects.BirdBaseZentralen(Standard.Components.clsGlobalFunctions.NZ(aktDaten.Item("Zentrale"), "")).Name)
                     End With
 
                     _DataTableLebensgeschichte.Rows.Add(Akt)
@@ -1189,8 +1189,8 @@ NextItem:
 
         ' With GUID_Daten set, only that one record is loaded, so Beringung and the recovery
         ' list then describe just that record.
-        If clsGlobalFunctions.GUID_Empty(GUID_Daten) = False Then
-            SB.Append(" AND tblDaten.GUID_Daten=" & clsGlobalFunctions.FormatGUID(GUID_Daten, _App.Database.OLEDBConnection, ",", True) & " ")
+        If Standard.Components.clsGlobalFunctions.GUID_Empty(GUID_Daten) = False Then
+            SB.Append(" AND tblDaten.GUID_Daten=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Daten, _App.Database.OLEDBConnection, ",", True) & " ")
         End If
 
         ' This ordering decides which row counts as the ringing record: the first row with
@@ -1217,8 +1217,8 @@ NextItem:
             ' The scan stops as soon as both a stale data flag and a stale print flag have
             ' been seen, because nothing more can change the decision.
             For Each row As DataRow In _Dataset.Tables(0).Rows
-                If CBool(clsGlobalFunctions.NZ(row.Item("Flag_DataValid"), 0)) = False Then bolFlag_DataValid = True
-                If CBool(clsGlobalFunctions.NZ(row.Item("Flag_DruckstatusValid"), 0)) = False Then bolFlag_DruckstatusValid = True
+                If CBool(Standard.Components.clsGlobalFunctions.NZ(row.Item("Flag_DataValid"), 0)) = False Then bolFlag_DataValid = True
+                If CBool(Standard.Components.clsGlobalFunctions.NZ(row.Item("Flag_DruckstatusValid"), 0)) = False Then bolFlag_DruckstatusValid = True
 
                 If bolFlag_DataValid = True And bolFlag_DruckstatusValid = True Then Exit For
             Next
@@ -1247,7 +1247,7 @@ NextItem:
 
         If DoUpdateKorrekturData = True Then
             For Each row As DataRow In _Dataset.Tables(0).Rows
-                If CBool(clsGlobalFunctions.NZ(row.Item("Flag_KorrekturDataValid"), 0)) = False Then bolFlag_KorrekturDataValid = True
+                If CBool(Standard.Components.clsGlobalFunctions.NZ(row.Item("Flag_KorrekturDataValid"), 0)) = False Then bolFlag_KorrekturDataValid = True
                 If bolFlag_KorrekturDataValid = True Then Exit For
             Next
 
@@ -1256,12 +1256,12 @@ NextItem:
                 ' recovery list must be filled before it runs. This split repeats the one in
                 ' the main loop for that reason.
                 For Each Row As DataRow In _Dataset.Tables(0).Rows
-                    If CInt(clsGlobalFunctions.NZ(Row.Item("ID_FundTyp"), 0)) = 540 And _Beringung Is Nothing = True Then
+                    If CInt(Standard.Components.clsGlobalFunctions.NZ(Row.Item("ID_FundTyp"), 0)) = 540 And _Beringung Is Nothing = True Then
                         AktItem = New clsBirdBaseBeobachtung(_App)
                         AktItem.FromRow(Row)
                         _Beringung = AktItem
                     Else
-                        Dim Akt_ID_Fundtyp As Object = clsGlobalFunctions.NZ(Row.Item("ID_Fundtyp"), 0)
+                        Dim Akt_ID_Fundtyp As Object = Standard.Components.clsGlobalFunctions.NZ(Row.Item("ID_Fundtyp"), 0)
                         If Akt_ID_Fundtyp = 540 Then Row.Item("ID_Fundtyp") = 541
                         _Wiederfunde.Add(Row)
                     End If
@@ -1287,25 +1287,25 @@ NextItem:
         ' replacement.
         For Each Row As DataRow In _Dataset.Tables(0).Rows
             If Ringnummer.Trim = "" Then
-                Ringnummer = clsGlobalFunctions.NZ(Row("RingnummerText"), "")
+                Ringnummer = Standard.Components.clsGlobalFunctions.NZ(Row("RingnummerText"), "")
                 lngRingtyp = eRingTyp.ErsterRing
 
                 ' These assignments change the object given to SetNewRingnummer, because
                 ' _Ringnummer holds that reference. The parts come from the first row in load
                 ' order, which need not be the ringing record; they are replaced below when a
                 ' ringing record exists.
-                _Ringnummer.Zentrale = clsGlobalFunctions.NZ(Row.Item("Zentrale"), "")
-                _Ringnummer.Ringserie = clsGlobalFunctions.NZ(Row.Item("Ringserie"), "")
-                _Ringnummer.Ringnummer = clsGlobalFunctions.NZ(Row.Item("Ringnummer"), "")
+                _Ringnummer.Zentrale = Standard.Components.clsGlobalFunctions.NZ(Row.Item("Zentrale"), "")
+                _Ringnummer.Ringserie = Standard.Components.clsGlobalFunctions.NZ(Row.Item("Ringserie"), "")
+                _Ringnummer.Ringnummer = Standard.Components.clsGlobalFunctions.NZ(Row.Item("Ringnummer"), "")
             End If
 
             ' The three parts are joined with single spaces and only the ends are trimmed. For
             ' example, Zentrale "AB", an empty Ringserie and Ringnummer "12" give "AB  12"
             ' with two inner spaces. All three empty give "".
-            RingnummerAlias = clsGlobalFunctions.NZ(Row("Alias_Zentrale"), "") & " " & clsGlobalFunctions.NZ(Row("Alias_Ringserie"), "") & " " & clsGlobalFunctions.NZ(Row("Alias_Ringnummer"), "")
+            RingnummerAlias = Standard.Components.clsGlobalFunctions.NZ(Row("Alias_Zentrale"), "") & " " & Standard.Components.clsGlobalFunctions.NZ(Row("Alias_Ringserie"), "") & " " & Standard.Components.clsGlobalFunctions.NZ(Row("Alias_Ringnummer"), "")
             RingnummerAlias = RingnummerAlias.Trim
 
-            Select Case clsGlobalFunctions.NZ(Row.Item("ID_AliasTyp"), 0)
+            Select Case Standard.Components.clsGlobalFunctions.NZ(Row.Item("ID_AliasTyp"), 0)
                 Case eAliasTyp.ZusatzringAlias
                     ' An additional ring labels only its own row with code 440. Unlike a
                     ' replacement, it does not change the ring carried on to later rows.
@@ -1333,7 +1333,7 @@ NextItem:
                     Row.Item("ID_RingtypLeben") = lngRingtyp
             End Select
 
-            Select Case CInt(clsGlobalFunctions.NZ(Row.Item("ID_RingtypLeben"), 0))
+            Select Case CInt(Standard.Components.clsGlobalFunctions.NZ(Row.Item("ID_RingtypLeben"), 0))
                 Case 440
                     Row.Item("RingtypLeben") = "Zusatzring"
                 Case 532
@@ -1344,7 +1344,7 @@ NextItem:
 
             'Korrektur Datenbankherkunft
             '###################################################
-            Select Case clsGlobalFunctions.FormatGUID_Std(clsGlobalFunctions.NZ(Row.Item("GUID_Datenbankherkunft"), "").ToString)
+            Select Case Standard.Components.clsGlobalFunctions.FormatGUID_Std(Standard.Components.clsGlobalFunctions.NZ(Row.Item("GUID_Datenbankherkunft"), "").ToString)
                 Case "{7E8DF1EB-A6F2-4C2C-846B-425F760B7310}" 'Online
                     Row("Datenbankherkunft") = "Online-Eingabe"
 
@@ -1362,24 +1362,24 @@ NextItem:
             End Select
 
 
-            If CBool(clsGlobalFunctions.NZ(Row.Item("Flag_KorrekturDataValid"), 0)) = False Then _Flag_KorrekturDataValid = False
-            If CBool(clsGlobalFunctions.NZ(Row.Item("Flag_DataValid"), 0)) = False Then _Flag_DataValid = False
-            If CBool(clsGlobalFunctions.NZ(Row.Item("Flag_DruckstatusValid"), 0)) = False Then _Flag_DruckstatusValid = False
+            If CBool(Standard.Components.clsGlobalFunctions.NZ(Row.Item("Flag_KorrekturDataValid"), 0)) = False Then _Flag_KorrekturDataValid = False
+            If CBool(Standard.Components.clsGlobalFunctions.NZ(Row.Item("Flag_DataValid"), 0)) = False Then _Flag_DataValid = False
+            If CBool(Standard.Components.clsGlobalFunctions.NZ(Row.Item("Flag_DruckstatusValid"), 0)) = False Then _Flag_DruckstatusValid = False
 
             ' The counts are summed over all rows, including the ringing row, which is still
             ' in the table at this point.
-            _CountErrors += CInt(clsGlobalFunctions.NZ(Row.Item("CountFehler"), 0))
-            _CountDruckpflicht += CInt(clsGlobalFunctions.NZ(Row.Item("CountDruckpflicht"), 0))
+            _CountErrors += CInt(Standard.Components.clsGlobalFunctions.NZ(Row.Item("CountFehler"), 0))
+            _CountDruckpflicht += CInt(Standard.Components.clsGlobalFunctions.NZ(Row.Item("CountDruckpflicht"), 0))
 
             strStep = "50"
 
             'Bestimmung des Datums der Erstbeobachtung
             '################################################
-            If IsDate(clsGlobalFunctions.NZ(Row.Item("Datum"), "")) = True Then
+            If IsDate(Standard.Components.clsGlobalFunctions.NZ(Row.Item("Datum"), "")) = True Then
                 If DatumErstesErgebnis Is Nothing = True Then
-                    DatumErstesErgebnis = CDate(clsGlobalFunctions.NZ(Row.Item("Datum"), ""))
-                ElseIf DatumErstesErgebnis > CDate(clsGlobalFunctions.NZ(Row.Item("Datum"), "")) Then
-                    DatumErstesErgebnis = CDate(clsGlobalFunctions.NZ(Row.Item("Datum"), ""))
+                    DatumErstesErgebnis = CDate(Standard.Components.clsGlobalFunctions.NZ(Row.Item("Datum"), ""))
+                ElseIf DatumErstesErgebnis > CDate(Standard.Components.clsGlobalFunctions.NZ(Row.Item("Datum"), "")) Then
+                    DatumErstesErgebnis = CDate(Standard.Components.clsGlobalFunctions.NZ(Row.Item("Datum"), ""))
                 End If
             End If
 
@@ -1394,12 +1394,12 @@ NextItem:
 
             'ggf. wird der Datensatz kein Beringungsdatensatz mehr sein.
             '##########################################################
-            If CInt(clsGlobalFunctions.NZ(Row.Item("ID_FundTyp"), 0)) = 540 And _Beringung Is Nothing = True Then
+            If CInt(Standard.Components.clsGlobalFunctions.NZ(Row.Item("ID_FundTyp"), 0)) = 540 And _Beringung Is Nothing = True Then
                 AktItem = New clsBirdBaseBeobachtung(_App)
                 AktItem.FromRow(Row)
                 _Beringung = AktItem
             Else
-                Dim Akt_ID_Fundtyp As Object = clsGlobalFunctions.NZ(Row.Item("ID_Fundtyp"), 0)
+                Dim Akt_ID_Fundtyp As Object = Standard.Components.clsGlobalFunctions.NZ(Row.Item("ID_Fundtyp"), 0)
                 If Akt_ID_Fundtyp = 540 Then Row.Item("ID_Fundtyp") = 541
                 ' _Wiederfunde holds references to rows of _Dataset.Tables(0), not copies of
                 ' their values. Reloading or disposing the dataset therefore affects these
@@ -1427,9 +1427,9 @@ NextItem:
         ' DataSet.Tables(0) and _Wiederfunde then hold the same recovery rows in the same
         ' order. Beringung is read through the property, which creates an empty object when no
         ' ringing record was loaded.
-        If clsGlobalFunctions.GUID_Empty(Beringung.GUID_Daten) = False Then
+        If Standard.Components.clsGlobalFunctions.GUID_Empty(Beringung.GUID_Daten) = False Then
             GUID_DatenErstbeobachtung = Beringung.GUID_Daten
-            Zeilen = _Dataset.Tables(0).Select("GUID_Daten='" & clsGlobalFunctions.FormatGUID_DataTable(GUID_DatenErstbeobachtung, _App.Database.DBMS) & "'")
+            Zeilen = _Dataset.Tables(0).Select("GUID_Daten='" & Standard.Components.clsGlobalFunctions.FormatGUID_DataTable(GUID_DatenErstbeobachtung, _App.Database.DBMS) & "'")
             If Zeilen.Length > 0 Then _Dataset.Tables(0).Rows.Remove(Zeilen(0))
         End If
     End Sub
@@ -1461,36 +1461,36 @@ NextItem:
         End Select
 
         For Each Row As DataRow In DataSetAlias.Tables(0).Rows
-            If listCheck.Contains(clsGlobalFunctions.NZ(Row.Item("Alias_Ringnummer"), "")) Then
+            If listCheck.Contains(Standard.Components.clsGlobalFunctions.NZ(Row.Item("Alias_Ringnummer"), "")) Then
                 Continue For
             End If
 
-            ID_AliasTyp = clsGlobalFunctions.NZ(Row.Item("ID_AliasTyp"), 0)
+            ID_AliasTyp = Standard.Components.clsGlobalFunctions.NZ(Row.Item("ID_AliasTyp"), 0)
 
             Select Case ID_AliasTyp
                 Case eAliasTyp.UmberingungAlias
                     If SB.Length > 0 Then SB.Append(", ")
-                    SB.Append(clsGlobalFunctions.NZ(Row.Item("Alias_Ringnummer"), "") & " (" & ReplaceText & ")")
+                    SB.Append(Standard.Components.clsGlobalFunctions.NZ(Row.Item("Alias_Ringnummer"), "") & " (" & ReplaceText & ")")
                     listCheck.Add(Row.Item("Alias_Ringnummer"))
 
                 Case eAliasTyp.ZusatzringAlias
                     If SB.Length > 0 Then SB.Append(", ")
-                    SB.Append(clsGlobalFunctions.NZ(Row.Item("Alias_Ringnummer"), "") & " (" & ZusatzringText & ")")
+                    SB.Append(Standard.Components.clsGlobalFunctions.NZ(Row.Item("Alias_Ringnummer"), "") & " (" & ZusatzringText & ")")
                     listCheck.Add(Row.Item("Alias_Ringnummer"))
             End Select
         Next
 
         For Each Row As DataRow In DataSetAlias.Tables(0).Rows
-            If listCheck.Contains(clsGlobalFunctions.NZ(Row.Item("Alias_Ringnummer"), "")) Then
+            If listCheck.Contains(Standard.Components.clsGlobalFunctions.NZ(Row.Item("Alias_Ringnummer"), "")) Then
                 Continue For
             End If
 
-            ID_AliasTyp = clsGlobalFunctions.NZ(Row.Item("ID_AliasTyp"), 0)
+            ID_AliasTyp = Standard.Components.clsGlobalFunctions.NZ(Row.Item("ID_AliasTyp"), 0)
 
             Select Case ID_AliasTyp
                 Case eAliasTyp.AblesbareRingnummerAlias
                     If SB.Length > 0 Then SB.Append(", ")
-                    SB.Append(clsGlobalFunctions.NZ(Row.Item("Alias_Ringnummer"), "") & " (" & ReadOnlyText & ")")
+                    SB.Append(Standard.Components.clsGlobalFunctions.NZ(Row.Item("Alias_Ringnummer"), "") & " (" & ReadOnlyText & ")")
                     listCheck.Add(Row.Item("Alias_Ringnummer"))
             End Select
         Next
@@ -1533,33 +1533,33 @@ NextItem:
         ListRingnummer.Add(RingnummerText(True))
 
         For Each Row As DataRow In DataSetAlias.Tables(0).Rows
-            If ListRingnummer.Contains(clsGlobalFunctions.NZ(Row.Item("Alias_Ringnummer"), "")) = True Then
+            If ListRingnummer.Contains(Standard.Components.clsGlobalFunctions.NZ(Row.Item("Alias_Ringnummer"), "")) = True Then
                 Continue For
             End If
 
             ' The number is recorded before the type is checked. A readable-number alias
             ' therefore produces no line but still blocks a later replacement or additional
             ' ring with the same number.
-            ListRingnummer.Add(clsGlobalFunctions.NZ(Row.Item("Alias_Ringnummer"), ""))
+            ListRingnummer.Add(Standard.Components.clsGlobalFunctions.NZ(Row.Item("Alias_Ringnummer"), ""))
 
-            Select Case CType(clsGlobalFunctions.NZ(Row.Item("ID_AliasTyp"), 0), Integer)
+            Select Case CType(Standard.Components.clsGlobalFunctions.NZ(Row.Item("ID_AliasTyp"), 0), Integer)
                 Case eAliasTyp.UmberingungAlias
                     ' The date is always written as dd.MM.yyyy, whatever the language.
-                    If IsDate(clsGlobalFunctions.NZ(Row.Item("Datum"), "")) = True Then
+                    If IsDate(Standard.Components.clsGlobalFunctions.NZ(Row.Item("Datum"), "")) = True Then
                         If SB.Length > 0 Then SB.Append(vbNewLine)
-                        SB.Append(TextNeuerRing & ": " & clsGlobalFunctions.NZ(Row.Item("Alias_Ringnummer"), "") & " (" & TextUmberingung & ": " & CType(clsGlobalFunctions.NZ(Row.Item("Datum"), ""), Date).ToString("dd.MM.yyyy") & ")")
+                        SB.Append(TextNeuerRing & ": " & Standard.Components.clsGlobalFunctions.NZ(Row.Item("Alias_Ringnummer"), "") & " (" & TextUmberingung & ": " & CType(Standard.Components.clsGlobalFunctions.NZ(Row.Item("Datum"), ""), Date).ToString("dd.MM.yyyy") & ")")
                     Else
                         If SB.Length > 0 Then SB.Append(vbNewLine)
-                        SB.Append(TextNeuerRing & ": " & clsGlobalFunctions.NZ(Row.Item("Alias_Ringnummer"), ""))
+                        SB.Append(TextNeuerRing & ": " & Standard.Components.clsGlobalFunctions.NZ(Row.Item("Alias_Ringnummer"), ""))
                     End If
 
                 Case eAliasTyp.ZusatzringAlias
-                    If IsDate(clsGlobalFunctions.NZ(Row.Item("Datum"), "")) = True Then
+                    If IsDate(Standard.Components.clsGlobalFunctions.NZ(Row.Item("Datum"), "")) = True Then
                         If SB.Length > 0 Then SB.Append(vbNewLine)
-                        SB.Append(TextZusatzring & ": " & clsGlobalFunctions.NZ(Row.Item("Alias_Ringnummer"), "") & " (" & TextAngebrachtAm & ": " & CType(clsGlobalFunctions.NZ(Row.Item("Datum"), ""), Date).ToString("dd.MM.yyyy") & ")")
+                        SB.Append(TextZusatzring & ": " & Standard.Components.clsGlobalFunctions.NZ(Row.Item("Alias_Ringnummer"), "") & " (" & TextAngebrachtAm & ": " & CType(Standard.Components.clsGlobalFunctions.NZ(Row.Item("Datum"), ""), Date).ToString("dd.MM.yyyy") & ")")
                     Else
                         If SB.Length > 0 Then SB.Append(vbNewLine)
-                        SB.Append(TextZusatzring & ": " & clsGlobalFunctions.NZ(Row.Item("Alias_Ringnummer"), ""))
+                        SB.Append(TextZusatzring & ": " & Standard.Components.clsGlobalFunctions.NZ(Row.Item("Alias_Ringnummer"), ""))
                     End If
             End Select
         Next
@@ -1610,12 +1610,12 @@ NextItem:
         If Me.Flag_KorrekturDataValid = True And Force = False Then Return True
 
         If HasBeringung Then
-            SB.Append(clsGlobalFunctions.FormatGUID(Beringung_GUID_Daten, _App.Database.OLEDBConnection, ",", True))
+            SB.Append(Standard.Components.clsGlobalFunctions.FormatGUID(Beringung_GUID_Daten, _App.Database.OLEDBConnection, ",", True))
         End If
 
         For Each Row As DataRow In DataSet.Tables(0).Rows
             If SB.Length > 0 Then SB.Append(",")
-            SB.Append(clsGlobalFunctions.FormatGUID(clsGlobalFunctions.NZ(Row.Item("GUID_Daten"), "").ToString, _App.Database.OLEDBConnection, ",", True))
+            SB.Append(Standard.Components.clsGlobalFunctions.FormatGUID(Standard.Components.clsGlobalFunctions.NZ(Row.Item("GUID_Daten"), "").ToString, _App.Database.OLEDBConnection, ",", True))
         Next
 
         ' The check collects its items before the old entries are deleted. Only the types 1 to
@@ -1630,11 +1630,11 @@ NextItem:
         SB_Values.Clear()
         For Each Akt As clsKorrekturInformationenItem In CheckBeobachtung.KorrekturData
             ' Items without a data GUID are not written but still count in _CountErrors below.
-            If clsGlobalFunctions.GUID_Empty(Akt.GUID_Daten) = True Then Continue For
+            If Standard.Components.clsGlobalFunctions.GUID_Empty(Akt.GUID_Daten) = True Then Continue For
 
             If SB_Values.Length > 0 Then SB_Values.Append(",")
             ' All items go into one multi-row INSERT, each with a new GUID as key.
-            SB_Values.Append("(" & clsGlobalFunctions.FormatGUID(Guid.NewGuid.ToString, _App.Database.OLEDBConnection, ",", True) & "," & clsGlobalFunctions.FormatGUID(Akt.GUID_Daten, _App.Database.OLEDBConnection, ",", True) & "," & CInt(Akt.ID_KorrekturTyp).ToString & "," & clsGlobalFunctions.FormatValue(Akt.Bemerkung, True, True, "", Nothing, False, False, False) & ")")
+            SB_Values.Append("(" & Standard.Components.clsGlobalFunctions.FormatGUID(Guid.NewGuid.ToString, _App.Database.OLEDBConnection, ",", True) & "," & Standard.Components.clsGlobalFunctions.FormatGUID(Akt.GUID_Daten, _App.Database.OLEDBConnection, ",", True) & "," & CInt(Akt.ID_KorrekturTyp).ToString & "," & Standard.Components.clsGlobalFunctions.FormatValue(Akt.Bemerkung, True, True, "", Nothing, False, False, False) & ")")
         Next
 
         If SB_Values.Length > 0 Then
@@ -1689,14 +1689,14 @@ NextItem:
         Dim IndexEnde As Integer = -1
 
         If HasBeringung = True Then
-            If clsGlobalFunctions.GUID_Equal(_Beringung.GUID_Daten, GUID_Daten_Start) = True Then IndexStart = 0
-            If clsGlobalFunctions.GUID_Equal(_Beringung.GUID_Daten, GUID_Daten_Ende) = True Then IndexEnde = 0
+            If Standard.Components.clsGlobalFunctions.GUID_Equal(_Beringung.GUID_Daten, GUID_Daten_Start) = True Then IndexStart = 0
+            If Standard.Components.clsGlobalFunctions.GUID_Equal(_Beringung.GUID_Daten, GUID_Daten_Ende) = True Then IndexEnde = 0
         End If
 
         For i As Integer = 0 To _Wiederfunde.Count - 1 Step 1
-            If IndexStart = -1 Then If clsGlobalFunctions.GUID_Equal(Wiederfund_GUID_Daten(i), GUID_Daten_Start) = True Then IndexStart = i + 1
+            If IndexStart = -1 Then If Standard.Components.clsGlobalFunctions.GUID_Equal(Wiederfund_GUID_Daten(i), GUID_Daten_Start) = True Then IndexStart = i + 1
 
-            If IndexEnde = -1 Then If clsGlobalFunctions.GUID_Equal(Wiederfund_GUID_Daten(i), GUID_Daten_Ende) = True Then IndexEnde = i + 1
+            If IndexEnde = -1 Then If Standard.Components.clsGlobalFunctions.GUID_Equal(Wiederfund_GUID_Daten(i), GUID_Daten_Ende) = True Then IndexEnde = i + 1
             If IndexStart > -1 And IndexEnde > -1 Then Exit For
         Next
 
@@ -1728,12 +1728,12 @@ NextItem:
             xStart = _Beringung.xWGS84
             yStart = _Beringung.yWGS84
         Else
-            xStart = clsGlobalFunctions.NZ(_Wiederfunde(IndexStart - 1).Item("xWGS84"), 0)
-            yStart = clsGlobalFunctions.NZ(_Wiederfunde(IndexStart - 1).Item("yWGS84"), 0)
+            xStart = Standard.Components.clsGlobalFunctions.NZ(_Wiederfunde(IndexStart - 1).Item("xWGS84"), 0)
+            yStart = Standard.Components.clsGlobalFunctions.NZ(_Wiederfunde(IndexStart - 1).Item("yWGS84"), 0)
         End If
 
-        Dim xEnde As Double = clsGlobalFunctions.NZ(_Wiederfunde(IndexEnde - 1).Item("xWGS84"), 0)
-        Dim yEnde As Double = clsGlobalFunctions.NZ(_Wiederfunde(IndexEnde - 1).Item("yWGS84"), 0)
+        Dim xEnde As Double = Standard.Components.clsGlobalFunctions.NZ(_Wiederfunde(IndexEnde - 1).Item("xWGS84"), 0)
+        Dim yEnde As Double = Standard.Components.clsGlobalFunctions.NZ(_Wiederfunde(IndexEnde - 1).Item("yWGS84"), 0)
 
         coord_Start = GetZentralpunktVector(ZentralpunktWGS84)
 
@@ -1794,11 +1794,11 @@ NextItem:
                         coord_Akt_y = _Beringung.yWGS84 + coord_Start.Y
                     End If
                 Else
-                    If clsGlobalFunctions.NZ(_Wiederfunde(akt - 1).Item("xWGS84"), 0) <> 0 Or clsGlobalFunctions.NZ(_Wiederfunde(akt - 1).Item("yWGS84"), 0) <> 0 Then
-                        coords_Orig(index) = New NetTopologySuite.Geometries.Coordinate(CDbl(clsGlobalFunctions.NZ(_Wiederfunde(akt - 1).Item("xWGS84"), 0) + coord_Start.X), CDbl(clsGlobalFunctions.NZ(_Wiederfunde(akt - 1).Item("yWGS84"), 0) + coord_Start.Y))
+                    If Standard.Components.clsGlobalFunctions.NZ(_Wiederfunde(akt - 1).Item("xWGS84"), 0) <> 0 Or Standard.Components.clsGlobalFunctions.NZ(_Wiederfunde(akt - 1).Item("yWGS84"), 0) <> 0 Then
+                        coords_Orig(index) = New NetTopologySuite.Geometries.Coordinate(CDbl(Standard.Components.clsGlobalFunctions.NZ(_Wiederfunde(akt - 1).Item("xWGS84"), 0) + coord_Start.X), CDbl(Standard.Components.clsGlobalFunctions.NZ(_Wiederfunde(akt - 1).Item("yWGS84"), 0) + coord_Start.Y))
                         index += 1
-                        coord_Akt_x = clsGlobalFunctions.NZ(_Wiederfunde(akt - 1).Item("xWGS84"), 0) + coord_Start.X
-                        coord_Akt_y = clsGlobalFunctions.NZ(_Wiederfunde(akt - 1).Item("yWGS84"), 0) + coord_Start.Y
+                        coord_Akt_x = Standard.Components.clsGlobalFunctions.NZ(_Wiederfunde(akt - 1).Item("xWGS84"), 0) + coord_Start.X
+                        coord_Akt_y = Standard.Components.clsGlobalFunctions.NZ(_Wiederfunde(akt - 1).Item("yWGS84"), 0) + coord_Start.Y
                     End If
 
                 End If

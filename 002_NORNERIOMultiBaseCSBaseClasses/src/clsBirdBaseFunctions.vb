@@ -785,7 +785,7 @@ Public Class clsBirdBaseFunctions
         ' PostgreSQL takes MIN here only after the cast to text; other engines take the GUID
         ' column directly. When several nest references exist, MIN picks one.
         Select Case Application.Database.DBMS
-            Case eDBMS.PostgreSQL
+            Case eDBMS.ePostGreSQL
                 strSQL.Append("(SELECT MIN(tblNestverweise.GUID_Nest::text) FROM tblNestVerweise WHERE tblNestverweise.GUID_Daten = tblDaten.GUID_Daten) AS GUID_Nest ")
             Case Else
                 strSQL.Append("(SELECT MIN(tblNestverweise.GUID_Nest) FROM tblNestVerweise WHERE tblNestverweise.GUID_Daten = tblDaten.GUID_Daten) AS GUID_Nest ")
@@ -2201,9 +2201,9 @@ Public Class clsBirdBaseFunctions
             "Date_Changed=" & clsGlobalFunctions.FormatDate(Now(), _App.Database.OLEDBConnection, False) & " ")
         strSQL.Append("WHERE ")
         ' Series and centre compare case-insensitively, across the centre's alias codes.
-        strSQL.Append("GUID_Ringserie IN (SELECT GUID_Ringserie FROM tblRingserien WHERE UPPER(Ringserie)=" & clsGlobalFunctions.FormatValue(Ringserie, True, True, "", eDBMS.Access, False, False, False).ToUpper & " AND UPPER(Zentrale) IN (" & _App.NetObjects.BirdBaseZentralen(Zentrale).Zentrale_Alias_InSQL(True).ToUpper & ")) ")
+        strSQL.Append("GUID_Ringserie IN (SELECT GUID_Ringserie FROM tblRingserien WHERE UPPER(Ringserie)=" & clsGlobalFunctions.FormatValue(Ringserie, True, True, "", eDBMS.eAccess, False, False, False).ToUpper & " AND UPPER(Zentrale) IN (" & _App.NetObjects.BirdBaseZentralen(Zentrale).Zentrale_Alias_InSQL(True).ToUpper & ")) ")
         ' Rows already holding the value are skipped, so their Date_Changed stays unchanged.
-        strSQL.Append("AND UPPER(Ringnummer)=" & clsGlobalFunctions.FormatValue(Ringnummer, True, True, "", eDBMS.Access, False, False, False).ToUpper & " AND ID_Ringverwendung <> " & CInt(ID_Ringverwendung))
+        strSQL.Append("AND UPPER(Ringnummer)=" & clsGlobalFunctions.FormatValue(Ringnummer, True, True, "", eDBMS.eAccess, False, False, False).ToUpper & " AND ID_Ringverwendung <> " & CInt(ID_Ringverwendung))
         _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection,
                                                 strSQL.ToString,
                                                 _App.Database.CommandTimeOut,

@@ -117,7 +117,7 @@ Public Class clsBirdBaseFunctionsUpdateZusatzData
 		strSQL.Append("ORDER BY Datum,ID_FundTyp")
 
 		Select Case Application.NetObjects.Access.DBMS(Application.Database.OLEDBConnection)
-			Case eDBMS.Access
+			Case eDBMS.eAccess
 				strSQL.Replace("LEFT OUTER JOIN", "LEFT JOIN")
 		End Select
 
@@ -781,7 +781,7 @@ Public Class clsBirdBaseFunctionsUpdateZusatzData
 		SQL.Append("ORDER BY tblDaten.Datum,tblDaten.ID_FundTyp ")
 
 		Select Case Application.NetObjects.Access.DBMS(Application.Database.OLEDBConnection)
-			Case eDBMS.Access
+			Case eDBMS.eAccess
 				SQL.Replace("LEFT OUTER JOIN", "LEFT JOIN")
 		End Select
 
@@ -1300,7 +1300,7 @@ Public Class clsBirdBaseFunctionsUpdateZusatzData
 			' Row limits depend on the DBMS. Other DBMS types get no limit, and all rows are read
 			' in one batch.
 			Select Case Application.Database.DBMS
-				Case eDBMS.Access, eDBMS.SQLServer, eDBMS.SQLServerExpress
+				Case eDBMS.eAccess, eDBMS.eSQLServer, eDBMS.eSQLServer
 					SQL.Append("TOP (5000) ")
 			End Select
 
@@ -1315,9 +1315,9 @@ Public Class clsBirdBaseFunctionsUpdateZusatzData
 			SQL.Append("tblDatenZusatz.Flag_DataValid=0 AND (tblLockStatus.ID_LockType=0 OR tblLockStatus.ID_Locktype IS NULL)")
 
 			Select Case Application.Database.DBMS
-				Case eDBMS.SQLiteDB
+				Case eDBMS.eSQLite
 					SQL.Append(" LIMIT 5000")
-				Case eDBMS.Oracle
+				Case eDBMS.eOracle
 					SQL.Append(" AND ROWNUM < 5001")
 			End Select
 
@@ -1436,7 +1436,7 @@ Public Class clsBirdBaseFunctionsUpdateZusatzData
 			SQL.Clear()
 			SQL.Append("SELECT ")
 			Select Case Application.Database.DBMS
-				Case eDBMS.Access, eDBMS.SQLServer, eDBMS.SQLServerExpress
+				Case eDBMS.eAccess, eDBMS.eSQLServer, eDBMS.eSQLServer
 					SQL.Append("TOP (1000) ")
 			End Select
 
@@ -1451,9 +1451,9 @@ Public Class clsBirdBaseFunctionsUpdateZusatzData
 			SQL.Append("(tblLockStatus.ID_Locktype=0 OR tblLockStatus.ID_Locktype IS NULL)")
 
 			Select Case Application.Database.DBMS
-				Case eDBMS.SQLiteDB
+				Case eDBMS.eSQLite
 					SQL.Append(" LIMIT 1000")
-				Case eDBMS.Oracle
+				Case eDBMS.eOracle
 					SQL.Append(" AND ROWNUM < 1001")
 			End Select
 

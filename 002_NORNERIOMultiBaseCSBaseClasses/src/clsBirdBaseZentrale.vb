@@ -220,7 +220,7 @@ Public Class clsBirdBaseZentrale
     Select Case _App.Database.DBMS
       ' Oracle and PostgreSQL compare strings case-sensitively by default, so both sides are
       ' upper-cased. The other systems are queried without UPPER.
-      Case Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+      Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
         ' Values are used as LIKE patterns and are not escaped, so wildcard characters in the
         ' input match as wildcards. The first table with a hit returns True. Discarded rows in
         ' tblTrash and ring aliases also count as used.
@@ -240,7 +240,7 @@ Public Class clsBirdBaseZentrale
     If GUID_Zentrale.Trim = "" Then Return False
     Dim tmp As String = Zentrale_Alias_InSQL(True)
     Select Case _App.Database.DBMS
-      Case Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+      Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
         ' Unlike IsRingUsedBeringung, any record type counts here and ring aliases are not
         ' checked.
         If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblDaten", "UPPER(Zentrale) IN (" & tmp & ") AND UPPER(Ringserie) LIKE UPPER('" & SqlText(Ringserie) & "') AND UPPER(Ringnummer) LIKE UPPER('" & SqlText(Ringnummer) & "')", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True) > 0 Then Return True
@@ -325,7 +325,7 @@ Public Class clsBirdBaseZentrale
     If GUID_Zentrale.Trim = "" Then Return ""
 
     Select Case _App.Database.DBMS
-      Case Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+      Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
         sql.Append("UPPER(Zentrale) IN (" & Zentrale_Alias_InSQL(True) & ") AND GUID_Ringserie=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Ringserie, _App.Database.OLEDBConnection, ",", True) & " AND UPPER(Ringnummer) LIKE UPPER('" & SqlText(Ringnummer.Trim) & "')")
       Case Else
         sql.Append("Zentrale IN (" & Zentrale_Alias_InSQL(True) & ") AND GUID_Ringserie=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Ringserie, _App.Database.OLEDBConnection, ",", True) & " AND Ringnummer LIKE '" & SqlText(Ringnummer.Trim) & "'")
@@ -345,7 +345,7 @@ Public Class clsBirdBaseZentrale
 
 
     Select Case _App.Database.DBMS
-      Case Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+      Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
         ' Only the series is upper-cased here. The ring number is just trimmed and relies on
         ' UPPER on the Oracle/PostgreSQL branch.
         sql.Append("UPPER(Zentrale) IN (" & Zentrale_Alias_InSQL(True) & ") AND UPPER(Ringserie) LIKE UPPER('" & SqlText(Ringserie.Trim.ToUpper) & "') AND UPPER(Ringnummer) LIKE UPPER('" & SqlText(Ringnummer.Trim) & "')")
@@ -366,7 +366,7 @@ Public Class clsBirdBaseZentrale
 
 
     Select Case _App.Database.DBMS
-      Case Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+      Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
         sql.Append("UPPER(Zentrale) IN (" & Zentrale_Alias_InSQL(True) & ") AND UPPER(Ringserie) LIKE UPPER('" & SqlText(Ringserie.Trim.ToUpper) & "')")
       Case Else
         sql.Append("Zentrale IN (" & Zentrale_Alias_InSQL(True) & ") AND Ringserie LIKE '" & SqlText(Ringserie.Trim.ToUpper) & "'")

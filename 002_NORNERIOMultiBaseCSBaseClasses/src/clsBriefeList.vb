@@ -104,7 +104,7 @@ Public Class clsBriefeList
 
         If _MaxItems > 0 Then
             Select Case _App.Database.DBMS
-                Case Enums.eDBMS.MicrosoftSQLServer, Enums.eDBMS.MicrosoftSQLServerCE
+                Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact
                     sSql.Append("TOP " & _MaxItems & " ")
             End Select
         End If
@@ -133,7 +133,7 @@ Public Class clsBriefeList
 
         If _MaxItems > 0 Then
             Select Case _App.Database.DBMS
-                Case Enums.eDBMS.Oracle
+                Case Enums.eDBMS.eOracle
                     If sbWhere.Length > 0 Then
                         sbWhere.Append(" AND ")
                     End If
@@ -153,7 +153,7 @@ Public Class clsBriefeList
         ' than SQL Server, Oracle and MySQL get no cap.
         If _MaxItems > 0 Then
             Select Case _App.Database.DBMS
-                Case Enums.eDBMS.MySQL
+                Case Enums.eDBMS.eMySQL
                     sSql.Append(" LIMIT " & MaxItems)
             End Select
         End If
@@ -168,14 +168,14 @@ Public Class clsBriefeList
         For i As Integer = _Dataset.Tables(0).Rows.Count - 1 To 0 Step -1
             rRow = _Dataset.Tables(0).Rows(i)
 
-            If clsGlobalFunctions.NZ(rRow.Item("FolderName"), "").ToString.Trim <> "" And clsGlobalFunctions.NZ(rRow.Item("FileName"), "").ToString.Trim <> "" Then
-                sFile = sFolder & clsGlobalFunctions.NZ(rRow.Item("FolderName"), "")
+            If Standard.Components.clsGlobalFunctions.NZ(rRow.Item("FolderName"), "").ToString.Trim <> "" And Standard.Components.clsGlobalFunctions.NZ(rRow.Item("FileName"), "").ToString.Trim <> "" Then
+                sFile = sFolder & Standard.Components.clsGlobalFunctions.NZ(rRow.Item("FolderName"), "")
 
                 If Not sFile.EndsWith("\") Then
                     sFile &= "\"
                 End If
 
-                sFile &= clsGlobalFunctions.NZ(rRow.Item("FileName"), "")
+                sFile &= Standard.Components.clsGlobalFunctions.NZ(rRow.Item("FileName"), "")
 
                 If IO.File.Exists(sFile) Then
                     rRow.Item("Dateipfad") = sFile
@@ -183,23 +183,23 @@ Public Class clsBriefeList
             End If
 
             ' A ring alias is appended to the type, so type T with alias A shows as "T (A)".
-            If clsGlobalFunctions.NZ(rRow.Item("Alias_RingnummerText"), "").ToString.Trim <> "" Then
-                rRow.Item("Brieftyp") = clsGlobalFunctions.NZ(rRow.Item("Brieftyp"), "") & " (" & clsGlobalFunctions.NZ(rRow.Item("Alias_RingnummerText"), "").ToString.Trim & ")"
+            If Standard.Components.clsGlobalFunctions.NZ(rRow.Item("Alias_RingnummerText"), "").ToString.Trim <> "" Then
+                rRow.Item("Brieftyp") = Standard.Components.clsGlobalFunctions.NZ(rRow.Item("Brieftyp"), "") & " (" & Standard.Components.clsGlobalFunctions.NZ(rRow.Item("Alias_RingnummerText"), "").ToString.Trim & ")"
             End If
 
             ' Only a blank stored addressee is filled, and only when the observer has a name.
             ' Salutation S, first name V and last name N give "S V N".
-            If clsGlobalFunctions.NZ(rRow.Item("Adressat"), "").ToString.Trim = "" And clsGlobalFunctions.NZ(rRow.Item("Adressat_Beobachter"), "").ToString.Trim <> "" Then
-                sFile = clsGlobalFunctions.NZ(rRow.Item("Nachname"), "").Trim
+            If Standard.Components.clsGlobalFunctions.NZ(rRow.Item("Adressat"), "").ToString.Trim = "" And Standard.Components.clsGlobalFunctions.NZ(rRow.Item("Adressat_Beobachter"), "").ToString.Trim <> "" Then
+                sFile = Standard.Components.clsGlobalFunctions.NZ(rRow.Item("Nachname"), "").Trim
 
-                If clsGlobalFunctions.NZ(rRow.Item("Vorname"), "").Trim <> "" Then
-                    sFile = clsGlobalFunctions.NZ(rRow.Item("Vorname"), "").Trim & " " & sFile
+                If Standard.Components.clsGlobalFunctions.NZ(rRow.Item("Vorname"), "").Trim <> "" Then
+                    sFile = Standard.Components.clsGlobalFunctions.NZ(rRow.Item("Vorname"), "").Trim & " " & sFile
                 End If
 
                 ' A null or zero ID_Anrede means no salutation. The salutation text is always
                 ' taken in German.
-                If clsGlobalFunctions.NZ(rRow.Item("ID_Anrede"), 0).ToString <> "0" Then
-                    sFile = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.UserRefList, CInt(clsGlobalFunctions.NZ(rRow.Item("ID_Anrede"), 0)), clsEnums.eSprache.German) & " " & sFile
+                If Standard.Components.clsGlobalFunctions.NZ(rRow.Item("ID_Anrede"), 0).ToString <> "0" Then
+                    sFile = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.UserRefList, CInt(Standard.Components.clsGlobalFunctions.NZ(rRow.Item("ID_Anrede"), 0)), clsEnums.eSprache.German) & " " & sFile
                 End If
 
                 ' When salutation, first and last name are all empty, the observer's display

@@ -124,22 +124,22 @@ Partial Public Class clsCloud
             ' inserted by this call are never removed by it.
             For Each Row As DataRow In oDataset.Tables(0).Rows
 
-                sThisGUID = clsGlobalFunctions.NZ(Row(CloudDependentTable.Parent_GUID_FieldName).ToString, "").ToString.Trim.ToLower
+                sThisGUID = Standard.Components.clsGlobalFunctions.NZ(Row(CloudDependentTable.Parent_GUID_FieldName).ToString, "").ToString.Trim.ToLower
 
                 If Not sThisGUID.Trim = "" Then
                     If Not MasterGUID.Contains(sThisGUID) Then
 
 
                         ' reset lock status
-                        _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_LockType_Tmp=ID_LockType WHERE GUID_Item=" & clsGlobalFunctions.FormatGUID(sThisGUID, _App.Database.OLEDBConnection, ",", True) & " AND ID_LockType <> ID_LockType_Tmp AND ID_LockType > 0", _CommandTimeOut, _App.Database.OLEDBTransaction)
-                        _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_LockType=0 WHERE GUID_Item=" & clsGlobalFunctions.FormatGUID(sThisGUID, _App.Database.OLEDBConnection, ",", True), _CommandTimeOut, _App.Database.OLEDBTransaction)
+                        _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_LockType_Tmp=ID_LockType WHERE GUID_Item=" & Standard.Components.clsGlobalFunctions.FormatGUID(sThisGUID, _App.Database.OLEDBConnection, ",", True) & " AND ID_LockType <> ID_LockType_Tmp AND ID_LockType > 0", _CommandTimeOut, _App.Database.OLEDBTransaction)
+                        _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_LockType=0 WHERE GUID_Item=" & Standard.Components.clsGlobalFunctions.FormatGUID(sThisGUID, _App.Database.OLEDBConnection, ",", True), _CommandTimeOut, _App.Database.OLEDBTransaction)
 
-                        _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "DELETE FROM " & CloudDependentTable.TableName & " WHERE " & CloudDependentTable.Parent_GUID_FieldName & "=" & clsGlobalFunctions.FormatGUID(sThisGUID, _App.Database.OLEDBConnection, ",", True), _CommandTimeOut, _App.Database.OLEDBTransaction)
+                        _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "DELETE FROM " & CloudDependentTable.TableName & " WHERE " & CloudDependentTable.Parent_GUID_FieldName & "=" & Standard.Components.clsGlobalFunctions.FormatGUID(sThisGUID, _App.Database.OLEDBConnection, ",", True), _CommandTimeOut, _App.Database.OLEDBTransaction)
 
                         MasterGUID.Add(sThisGUID)
 
                         ' restore lock status
-                        _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_LockType=ID_LockType_Tmp WHERE GUID_Item=" & clsGlobalFunctions.FormatGUID(sThisGUID, _App.Database.OLEDBConnection, ",", True), _CommandTimeOut, _App.Database.OLEDBTransaction)
+                        _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_LockType=ID_LockType_Tmp WHERE GUID_Item=" & Standard.Components.clsGlobalFunctions.FormatGUID(sThisGUID, _App.Database.OLEDBConnection, ",", True), _CommandTimeOut, _App.Database.OLEDBTransaction)
 
                     End If
                 End If
@@ -169,7 +169,7 @@ Partial Public Class clsCloud
                 sPN = CloudDependentTable.Parent_TableName
 
                 ' Unlike the delete pass, this value is used without trimming or lower-casing.
-                sThisGUID = clsGlobalFunctions.NZ(Row(CloudDependentTable.Parent_GUID_FieldName).ToString, "")
+                sThisGUID = Standard.Components.clsGlobalFunctions.NZ(Row(CloudDependentTable.Parent_GUID_FieldName).ToString, "")
 
                 Select Case CloudDependentTable.CloudDependentTable
                     ' Layer tables skip the parent-table check. If Me(sThisGUID) is True, the
@@ -178,8 +178,8 @@ Partial Public Class clsCloud
                     ' always run.
                     Case ClsCloudDependentTableType.tblLayers, ClsCloudDependentTableType.tblLayerLabeling
                         If Not Me(sThisGUID) Then
-                            If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblTrash", "GUID_Daten=" & clsGlobalFunctions.FormatGUID(sThisGUID, _App.Database.OLEDBConnection, ",", True), _CommandTimeOut, _App.Database.OLEDBTransaction) = 0 And _
-                                  _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "GUID_Daten", "tblDaten", "GUID_Daten=" & clsGlobalFunctions.FormatGUID(sThisGUID, _App.Database.OLEDBConnection, ",", True), _CommandTimeOut, _App.Database.OLEDBTransaction) = 0 Then
+                            If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblTrash", "GUID_Daten=" & Standard.Components.clsGlobalFunctions.FormatGUID(sThisGUID, _App.Database.OLEDBConnection, ",", True), _CommandTimeOut, _App.Database.OLEDBTransaction) = 0 And _
+                                  _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "GUID_Daten", "tblDaten", "GUID_Daten=" & Standard.Components.clsGlobalFunctions.FormatGUID(sThisGUID, _App.Database.OLEDBConnection, ",", True), _CommandTimeOut, _App.Database.OLEDBTransaction) = 0 Then
 
                                 Continue For
                             End If
@@ -190,8 +190,8 @@ Partial Public Class clsCloud
 
                     Case ClsCloudDependentTableType.tblLayerColumns
                         If Not Me(sThisGUID) Then
-                            If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblTrash", "GUID_Daten=" & clsGlobalFunctions.FormatGUID(sThisGUID, _App.Database.OLEDBConnection, ",", True), _CommandTimeOut, _App.Database.OLEDBTransaction) = 0 And _
-                                  _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "GUID_Daten", "tblDaten", "GUID_Daten=" & clsGlobalFunctions.FormatGUID(sThisGUID, _App.Database.OLEDBConnection, ",", True), _CommandTimeOut, _App.Database.OLEDBTransaction) = 0 Then
+                            If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblTrash", "GUID_Daten=" & Standard.Components.clsGlobalFunctions.FormatGUID(sThisGUID, _App.Database.OLEDBConnection, ",", True), _CommandTimeOut, _App.Database.OLEDBTransaction) = 0 And _
+                                  _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "GUID_Daten", "tblDaten", "GUID_Daten=" & Standard.Components.clsGlobalFunctions.FormatGUID(sThisGUID, _App.Database.OLEDBConnection, ",", True), _CommandTimeOut, _App.Database.OLEDBTransaction) = 0 Then
 
                                 Continue For
                             End If
@@ -204,7 +204,7 @@ Partial Public Class clsCloud
 
                 ' This looks up the parent table by the same field name as the child's parent
                 ' GUID field. A row whose parent is missing locally is skipped.
-                If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", sPN, CloudDependentTable.Parent_GUID_FieldName & "=" & clsGlobalFunctions.FormatGUID(sThisGUID, _App.Database.OLEDBConnection, ",", True), _CommandTimeOut, _App.Database.OLEDBTransaction) = 0 Then
+                If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", sPN, CloudDependentTable.Parent_GUID_FieldName & "=" & Standard.Components.clsGlobalFunctions.FormatGUID(sThisGUID, _App.Database.OLEDBConnection, ",", True), _CommandTimeOut, _App.Database.OLEDBTransaction) = 0 Then
                     Continue For
                 End If
 
@@ -225,8 +225,8 @@ EmptyRecord:
             Try
 
                 ' reset lock status
-                _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_LockType_Tmp=ID_LockType WHERE GUID_Item=" & clsGlobalFunctions.FormatGUID(sThisGUID, _App.Database.OLEDBConnection, ",", True) & " AND ID_LockType <> ID_LockType_Tmp AND ID_LockType > 0", _CommandTimeOut, _App.Database.OLEDBTransaction)
-                _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_LockType=0 WHERE GUID_Item=" & clsGlobalFunctions.FormatGUID(sThisGUID, _App.Database.OLEDBConnection, ",", True), _CommandTimeOut, _App.Database.OLEDBTransaction)
+                _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_LockType_Tmp=ID_LockType WHERE GUID_Item=" & Standard.Components.clsGlobalFunctions.FormatGUID(sThisGUID, _App.Database.OLEDBConnection, ",", True) & " AND ID_LockType <> ID_LockType_Tmp AND ID_LockType > 0", _CommandTimeOut, _App.Database.OLEDBTransaction)
+                _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_LockType=0 WHERE GUID_Item=" & Standard.Components.clsGlobalFunctions.FormatGUID(sThisGUID, _App.Database.OLEDBConnection, ",", True), _CommandTimeOut, _App.Database.OLEDBTransaction)
 
                 Dim oCommand As OleDbCommand
                 Dim sbSQL, sbValues As System.Text.StringBuilder
@@ -287,7 +287,7 @@ EmptyRecord:
                                 Case "Date".ToLower, "DateTime".ToLower, "Time".ToLower
                                     If Not Row(oColumn.ColumnName) Is DBNull.Value Then
                                         dValue = CType(Row(oColumn.ColumnName), DateTime)
-                                        sFieldValue = clsGlobalFunctions.FormatDate(dValue, _App.Database.OLEDBConnection, False, False)
+                                        sFieldValue = Standard.Components.clsGlobalFunctions.FormatDate(dValue, _App.Database.OLEDBConnection, False, False)
                                     Else
                                         sFieldValue = "NULL"
                                     End If
@@ -299,9 +299,9 @@ EmptyRecord:
                                 Case "Double".ToLower, "Single".ToLower
                                     sFieldValue = Row(oColumn.ColumnName).ToString.Replace(",", ".")
                                 Case "guid".ToLower
-                                    sFieldValue = clsGlobalFunctions.FormatGUID(Row(oColumn.ColumnName).ToString, _App.Database.OLEDBConnection, ",", True)
+                                    sFieldValue = Standard.Components.clsGlobalFunctions.FormatGUID(Row(oColumn.ColumnName).ToString, _App.Database.OLEDBConnection, ",", True)
                                 Case "Boolean".ToLower
-                                    sFieldValue = clsGlobalFunctions.FormatBoolean(clsGlobalFunctions.NZ(Row(oColumn.ColumnName), 0), _App.Database.OLEDBConnection)
+                                    sFieldValue = Standard.Components.clsGlobalFunctions.FormatBoolean(Standard.Components.clsGlobalFunctions.NZ(Row(oColumn.ColumnName), 0), _App.Database.OLEDBConnection)
                                 Case Else
                                     ' Single quotes are doubled so the text stays one literal.
                                     ' For example, it's becomes 'it''s'.
@@ -340,7 +340,7 @@ EmptyRecord:
                 oCommand.ExecuteNonQuery()
 
                 ' restore lock status
-                _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_LockType=ID_LockType_Tmp WHERE GUID_Item=" & clsGlobalFunctions.FormatGUID(sThisGUID, _App.Database.OLEDBConnection, ",", True), _CommandTimeOut, _App.Database.OLEDBTransaction)
+                _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_LockType=ID_LockType_Tmp WHERE GUID_Item=" & Standard.Components.clsGlobalFunctions.FormatGUID(sThisGUID, _App.Database.OLEDBConnection, ",", True), _CommandTimeOut, _App.Database.OLEDBTransaction)
 
             Catch ex As Exception
                 If _App.Database.HasTransaction() Then

@@ -83,10 +83,10 @@ Partial Public Class clsCloud
 
             Select Case _App.Database.DBMS
 
-                Case clsDBManagement.eDBMS.Oracle
+                Case clsDBManagement.eDBMS.eOracle
                     sCommand = "SELECT * FROM " & CloudTable.TableName & " WHERE ROWNUM < 2"
 
-                Case clsDBManagement.eDBMS.SQLServer
+                Case clsDBManagement.eDBMS.eSQLServer
                     sCommand = "SELECT TOP (1) * FROM " & CloudTable.TableName
 
                 Case Else

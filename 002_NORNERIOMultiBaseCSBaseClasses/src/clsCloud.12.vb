@@ -17,16 +17,11 @@ Partial Public Class clsCloud
 
 #Region "Eigenständige Klasse (keine geerbte Klasse)"
 
-    Private WithEvents DataMaintenance As clsDataMaintenance
 
 #End Region
 
 #Region "Subclasses and enumerations"
 
-    Public Delegate Sub LogActionEventHandler(ByVal sLog As String)
-    Public Delegate Sub LogDetailEventHandler(ByVal LogDetail As String)
-    Public Delegate Sub SyncErrorEventHandler(ByVal ErrNumber As Integer, ByVal ErrMessage As String)
-    Private Delegate Sub SyncErrorInternEventHandler()
 
     Public Enum eSyncStatus As Integer
         NoAction = 0
@@ -78,7 +73,7 @@ Partial Public Class clsCloud
                         Return 0
 
                     Else
-                        Return CInt(clsGlobalFunctions.NZ(ds.Tables(0).Rows(0).Item(0), 0))
+                        Return CInt(Standard.Components.clsGlobalFunctions.NZ(ds.Tables(0).Rows(0).Item(0), 0))
 
                     End If
                 Else
@@ -120,7 +115,7 @@ Partial Public Class clsCloud
 
             If _App.Database.IsConnectionOpen = False Then _App.Database.OLEDBConnection.Open()
 
-            SQL = "SELECT " & IDFieldName & " FROM " & TableName & " WHERE " & GUIDFieldName & " = " & clsGlobalFunctions.FormatGUID(GUID, _App.Database.OLEDBConnection, ",", True)
+            SQL = "SELECT " & IDFieldName & " FROM " & TableName & " WHERE " & GUIDFieldName & " = " & Standard.Components.clsGlobalFunctions.FormatGUID(GUID, _App.Database.OLEDBConnection, ",", True)
             ds = New DataSet
 
             If _App.Database.HasTransaction = False Then
@@ -176,7 +171,7 @@ Partial Public Class clsCloud
 
             ' The single ? placeholder is bound by position to the one parameter added below;
             ' OleDb ignores the name "@WKB".
-            SQL = "UPDATE tblGeometrie SET WKB=? WHERE GUID_Ort= " & clsGlobalFunctions.FormatGUID(GUID_Ort, _App.Database.OLEDBConnection, ",", True)
+            SQL = "UPDATE tblGeometrie SET WKB=? WHERE GUID_Ort= " & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Ort, _App.Database.OLEDBConnection, ",", True)
 
             If SQL = "" Then Return False
 
@@ -222,7 +217,7 @@ Partial Public Class clsCloud
         End If
     End Sub
 
-    Private Sub _DataMaintenance_LogError(ErrMsg As String) Handles DataMaintenance.LogError
+    Private Sub _DataMaintenance_LogError(ErrMsg As String) Handles _DataMaintenance.LogError
         ' Data maintenance errors are logged with an empty source and number -99.
         LogError("Error (DataMaintenance): " & ErrMsg, "", -99)
     End Sub

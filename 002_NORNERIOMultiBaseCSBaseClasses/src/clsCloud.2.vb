@@ -34,10 +34,8 @@ Partial Public Class clsCloud
 
 #Region "Cloud: Properties"
 
-    Public Property Proxy() As clsProxyProperties
 
 
-    Public Property ServerURL() As String
 
 #End Region
 
@@ -200,7 +198,7 @@ Partial Public Class clsCloud
             End If
 
             ' --- DB-System bestimmen
-            If (DBMS(_App.Database.OLEDBConnection) = eDBMS.eNone) Then
+            If (DBMS(_App.Database.OLEDBConnection) = eDBMS.eUnbekannt) Then
                 _SyncErrorMessage = "Das Datenbanksystem wird nicht unterstützt."
                 _SyncErrorNumber = -5
                 _SyncErrorSource = "DoWork"

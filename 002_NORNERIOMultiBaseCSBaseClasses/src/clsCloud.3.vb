@@ -293,7 +293,7 @@ Partial Public Class clsCloud
                             ' The same filter is built for SQLiteSpatialite and handed to the
                             ' server with the dependent rows. This overwrites the parent ID list,
                             ' which the next batch reassigns anyway.
-                            SQL = CloudTable.CloudDependentTables(i)(Dataset, eDBMS.SQLiteSpatialite)
+                            SQL = CloudTable.CloudDependentTables(i)(Dataset, eDBMS.eSQLite)
 
                             If SQL_Dependent.Trim = "" Then Continue For
 

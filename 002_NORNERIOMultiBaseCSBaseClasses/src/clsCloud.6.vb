@@ -45,15 +45,15 @@ Partial Public Class clsCloud
                 Dim oDataTableUpload As DataSet
 
                 Select Case _App.Database.DBMS
-                    Case eDBMS.Oracle
+                    Case eDBMS.eOracle
                         ' ROWNUM < 101 takes at most 100 rows, the same batch size that the TOP
                         ' 100 queries use.
                         oDataTableUpload = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT GUID_DR AS GUID_DR FROM tblDeletedRecords WHERE (Flag_InService IS NULL OR Flag_InService=0) AND ROWNUM < 101", _CommandTimeOut, False, _App.Database.OLEDBTransaction)
-                    Case eDBMS.MSSQL
+                    Case eDBMS.eSQLServer
                         oDataTableUpload = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT TOP (100) GUID_DR FROM tblDeletedRecords WHERE Flag_InService IS NULL OR Flag_InService=0", _CommandTimeOut, False, _App.Database.OLEDBTransaction)
-                    Case eDBMS.MySQL
+                    Case eDBMS.eMySQL
                         oDataTableUpload = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT TOP 100 GUID_DR FROM tblDeletedRecords WHERE Flag_InService IS NULL OR Flag_InService=0", _CommandTimeOut, False, _App.Database.OLEDBTransaction)
-                    Case eDBMS.SQLite
+                    Case eDBMS.eSQLite
                         oDataTableUpload = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT TOP 100 GUID_DR FROM tblDeletedRecords WHERE Flag_InService IS NULL OR Flag_InService=0", _CommandTimeOut, False, _App.Database.OLEDBTransaction)
                     Case Else
                         oDataTableUpload = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT TOP 100 GUID_DR FROM tblDeletedRecords WHERE Flag_InService IS NULL OR Flag_InService=0", _CommandTimeOut, False, _App.Database.OLEDBTransaction)

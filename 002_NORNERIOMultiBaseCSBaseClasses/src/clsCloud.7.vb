@@ -21,7 +21,6 @@ Partial Public Class clsCloud
 
 #Region "Proprties"
 
-    Private Property _Cloud As NORNERIO.MultiBaseCS.BaseClasses.MBCS_Cloud_Web.MBCS_Cloud
 
 #End Region
 

@@ -101,7 +101,7 @@ Public Class clsCloudFunctions
     If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection,
                                     "*",
                                     "tblDeletedRecords",
-                                    "GUID_DR=" & clsGlobalFunctions.FormatGUID(GUID_Daten, _App.Database.OLEDBConnection),
+                                    "GUID_DR=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Daten, _App.Database.OLEDBConnection),
                                     CommandTimeOut,
                                     _App.Database.OLEDBTransaction) > 0 Then Return True
 
@@ -133,7 +133,7 @@ Public Class clsCloudFunctions
     Try
       If Not _App.Database.IsConnectionOpen Then _App.Database.OLEDBConnection.Open()
 
-      Return clsGlobalFunctions.NZ(_App.NetObjects.Access.DMax(_App.Database.OLEDBConnection,
+      Return Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DMax(_App.Database.OLEDBConnection,
                                                                IDFieldName,
                                                                TableName,
                                                                "",
@@ -159,9 +159,9 @@ Public Class clsCloudFunctions
 
       If Not _App.Database.IsConnectionOpen Then _App.Database.OLEDBConnection.Open()
 
-      Dim strQuery As String = "SELECT " & IDFieldName & " FROM " & TableName & " WHERE " & GUIDFieldName & " = " & clsGlobalFunctions.FormatGUID(GUID, _App.Database.OLEDBConnection)
+      Dim strQuery As String = "SELECT " & IDFieldName & " FROM " & TableName & " WHERE " & GUIDFieldName & " = " & Standard.Components.clsGlobalFunctions.FormatGUID(GUID, _App.Database.OLEDBConnection)
 
-      Return clsGlobalFunctions.NZ(_App.Database.ExecuteScalar(strQuery), 0)
+      Return Standard.Components.clsGlobalFunctions.NZ(_App.Database.ExecuteScalar(strQuery), 0)
     Catch ex As Exception
       RaiseEvent LogError(ex.Message, 0, "GetIDFromGUID", "")
       Return 0
@@ -194,7 +194,7 @@ Public Class clsCloudFunctions
                                                          "tblGeometrie",
                                                          "WKB",
                                                          WKB,
-                                                         "GUID_Ort=" & clsGlobalFunctions.FormatGUID(GUID_Ort, _App.Database.OLEDBConnection),
+                                                         "GUID_Ort=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Ort, _App.Database.OLEDBConnection),
                                                          CommandTimeOut,
                                                          _App.Database.OLEDBTransaction,
                                                          "")
@@ -225,7 +225,7 @@ Public Class clsCloudFunctions
                                                          "tblUser",
                                                          FieldName,
                                                          oItem,
-                                                         "GUID_User=" & clsGlobalFunctions.FormatGUID(GUID_User, _App.Database.OLEDBConnection),
+                                                         "GUID_User=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_User, _App.Database.OLEDBConnection),
                                                          CommandTimeOut,
                                                          _App.Database.OLEDBTransaction,
                                                          "")
@@ -384,8 +384,8 @@ Public Class clsCloudFunctions
         TargetTable = CloudTable.TableName
         ' Despite its name, DeleteGUID is the row's key GUID on every path: lock handling, events,
         ' deletes and the tblDaten step.
-        DeleteGUID = clsGlobalFunctions.NZ(oRowDataset(CloudTable.GUID_FieldName).ToString, "")
-        lID = clsGlobalFunctions.NZ(oRowDataset(CloudTable.ID_FieldName), 0)
+        DeleteGUID = Standard.Components.clsGlobalFunctions.NZ(oRowDataset(CloudTable.GUID_FieldName).ToString, "")
+        lID = Standard.Components.clsGlobalFunctions.NZ(oRowDataset(CloudTable.ID_FieldName), 0)
 
         DoUpdate = False
 
@@ -401,8 +401,8 @@ Public Class clsCloudFunctions
           ' locked row is skipped entirely and only LockedItem is raised.
           If CanDisableLockStatus Then
             'LockStatus auf tmp kopieren
-            _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_LockType_Tmp=ID_LockType WHERE GUID_Item=" & clsGlobalFunctions.FormatGUID(DeleteGUID, _App.Database.OLEDBConnection) & " AND ID_LockType <> ID_LockType_Tmp AND ID_LockType > 0", CommandTimeOut, _App.Database.OLEDBTransaction, False)
-            _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_LockType=0 WHERE GUID_Item=" & clsGlobalFunctions.FormatGUID(DeleteGUID, _App.Database.OLEDBConnection), CommandTimeOut, _App.Database.OLEDBTransaction, False)
+            _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_LockType_Tmp=ID_LockType WHERE GUID_Item=" & Standard.Components.clsGlobalFunctions.FormatGUID(DeleteGUID, _App.Database.OLEDBConnection) & " AND ID_LockType <> ID_LockType_Tmp AND ID_LockType > 0", CommandTimeOut, _App.Database.OLEDBTransaction, False)
+            _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_LockType=0 WHERE GUID_Item=" & Standard.Components.clsGlobalFunctions.FormatGUID(DeleteGUID, _App.Database.OLEDBConnection), CommandTimeOut, _App.Database.OLEDBTransaction, False)
           Else
             RaiseEvent LockedItem(CloudTable.CloudTable, DeleteGUID)
             Continue For
@@ -416,8 +416,8 @@ Public Class clsCloudFunctions
         ' DoDeleteDS set.
         Select Case CloudTable.CloudTable
           Case eCloudTables.tblDaten
-            DoDeleteDS = clsGlobalFunctions.NZ(oRowDataset("Flag_Deleted"), 0)
-            DoSkip = clsGlobalFunctions.NZ(oRowDataset("Flag_Trash"), 0)
+            DoDeleteDS = Standard.Components.clsGlobalFunctions.NZ(oRowDataset("Flag_Deleted"), 0)
+            DoSkip = Standard.Components.clsGlobalFunctions.NZ(oRowDataset("Flag_Trash"), 0)
 
             ' A GUID listed in tblDeletedRecords counts as deleted even when the cloud row does
             ' not carry Flag_Deleted.
@@ -443,7 +443,7 @@ Public Class clsCloudFunctions
             lCount = _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection,
                                                    "*",
                                                    "tblDaten",
-                                                   "GUID_Daten=" & clsGlobalFunctions.FormatGUID(DeleteGUID, _App.Database.OLEDBConnection),
+                                                   "GUID_Daten=" & Standard.Components.clsGlobalFunctions.FormatGUID(DeleteGUID, _App.Database.OLEDBConnection),
                                                    CommandTimeOut,
                                                    _App.Database.OLEDBTransaction)
 
@@ -452,7 +452,7 @@ Public Class clsCloudFunctions
               lCount = _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection,
                                                      "*",
                                                      "tblTrash",
-                                                     "GUID_Daten=" & clsGlobalFunctions.FormatGUID(DeleteGUID, _App.Database.OLEDBConnection),
+                                                     "GUID_Daten=" & Standard.Components.clsGlobalFunctions.FormatGUID(DeleteGUID, _App.Database.OLEDBConnection),
                                                      CommandTimeOut,
                                                      _App.Database.OLEDBTransaction)
 
@@ -465,7 +465,7 @@ Public Class clsCloudFunctions
             lCount = _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection,
                                                    CloudTable.GUID_FieldName,
                                                    CloudTable.TableName,
-                                                  CloudTable.GUID_FieldName & "=" & clsGlobalFunctions.FormatGUID(oRowDataset(CloudTable.GUID_FieldName).ToString(), _App.Database.OLEDBConnection),
+                                                  CloudTable.GUID_FieldName & "=" & Standard.Components.clsGlobalFunctions.FormatGUID(oRowDataset(CloudTable.GUID_FieldName).ToString(), _App.Database.OLEDBConnection),
                                                   CommandTimeOut, _App.Database.OLEDBTransaction)
 
 
@@ -473,11 +473,11 @@ Public Class clsCloudFunctions
             lCount = _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection,
                                                    CloudTable.GUID_FieldName,
                                                    CloudTable.TableName,
-                                                   CloudTable.GUID_FieldName & "=" & clsGlobalFunctions.FormatGUID(oRowDataset(CloudTable.GUID_FieldName).ToString(), _App.Database.OLEDBConnection),
+                                                   CloudTable.GUID_FieldName & "=" & Standard.Components.clsGlobalFunctions.FormatGUID(oRowDataset(CloudTable.GUID_FieldName).ToString(), _App.Database.OLEDBConnection),
                                                    CommandTimeOut, _App.Database.OLEDBTransaction)
 
             ' Flag_Deleted is only read when the download carries that column.
-            If oRowDataset.Table.Columns.Contains("Flag_Deleted") Then DoDeleteDS = clsGlobalFunctions.NZ(oRowDataset("Flag_Deleted"), 0)
+            If oRowDataset.Table.Columns.Contains("Flag_Deleted") Then DoDeleteDS = Standard.Components.clsGlobalFunctions.NZ(oRowDataset("Flag_Deleted"), 0)
 
             If Not DoDeleteData AndAlso DoDeleteDS Then
               'gelöschte Datensätze werden nicht gelöscht
@@ -533,12 +533,12 @@ Public Class clsCloudFunctions
                   Case clsEnums.eCloudWorkModus.Import
                     Select Case CloudTable.CloudTable
                       Case eCloudTables.tblImporte
-                        strValue = clsGlobalFunctions.FormatGUID(oRowDataset(C.ColumnName).ToString(), _App.Database.OLEDBConnection)
+                        strValue = Standard.Components.clsGlobalFunctions.FormatGUID(oRowDataset(C.ColumnName).ToString(), _App.Database.OLEDBConnection)
                       Case Else
-                        strValue = clsGlobalFunctions.FormatGUID(GUID_Import, _App.Database.OLEDBConnection)
+                        strValue = Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Import, _App.Database.OLEDBConnection)
                     End Select
                   Case clsEnums.eCloudWorkModus.Sync
-                    strValue = clsGlobalFunctions.FormatGUID(oRowDataset(C.ColumnName).ToString(), _App.Database.OLEDBConnection)
+                    strValue = Standard.Components.clsGlobalFunctions.FormatGUID(oRowDataset(C.ColumnName).ToString(), _App.Database.OLEDBConnection)
                 End Select
 
               ' Without CanSyncUser, new rows belong to the logged-in Application.User, not the
@@ -546,12 +546,12 @@ Public Class clsCloudFunctions
               Case "GUID_User".ToUpper
                 Select Case CloudTable.CloudTable
                   Case eCloudTables.tblUser
-                    strValue = clsGlobalFunctions.FormatGUID(oRowDataset(C.ColumnName).ToString(), _App.Database.OLEDBConnection)
+                    strValue = Standard.Components.clsGlobalFunctions.FormatGUID(oRowDataset(C.ColumnName).ToString(), _App.Database.OLEDBConnection)
                   Case Else
                     If CanSyncUser Then
-                      strValue = clsGlobalFunctions.FormatGUID(oRowDataset(C.ColumnName).ToString(), _App.Database.OLEDBConnection)
+                      strValue = Standard.Components.clsGlobalFunctions.FormatGUID(oRowDataset(C.ColumnName).ToString(), _App.Database.OLEDBConnection)
                     Else
-                      strValue = clsGlobalFunctions.FormatGUID(Application.User.GUID_User, _App.Database.OLEDBConnection)
+                      strValue = Standard.Components.clsGlobalFunctions.FormatGUID(Application.User.GUID_User, _App.Database.OLEDBConnection)
                     End If
                 End Select
 
@@ -579,7 +579,7 @@ Public Class clsCloudFunctions
                 Else
                   If Not oRowDataset("Date_Service") Is DBNull.Value Then
                     vSaveDate = oRowDataset("Date_Service")
-                    strValue = clsGlobalFunctions.FormatDate(vSaveDate, _App.Database.OLEDBConnection, True)
+                    strValue = Standard.Components.clsGlobalFunctions.FormatDate(vSaveDate, _App.Database.OLEDBConnection, True)
                   Else
                     strValue = "NULL"
                   End If
@@ -598,7 +598,7 @@ Public Class clsCloudFunctions
               Case "Anzahl".ToUpper
                 Select Case CloudTable.CloudTable
                   Case eCloudTables.tblDaten, eCloudTables.tblLiteratur
-                    If Not IsNumber(clsGlobalFunctions.NZ(oRowDataset("Anzahl_Min"), "")) Then
+                    If Not IsNumber(Standard.Components.clsGlobalFunctions.NZ(oRowDataset("Anzahl_Min"), "")) Then
                       'relevant und aufbereitete Feldinhalte sind mit bereits korrekten Hochkommata versehen
                       strValue = "'" & oRowDataset("Anzahl").ToString().Replace("'", "''") & "'"
                     Else
@@ -621,13 +621,13 @@ Public Class clsCloudFunctions
               ' Date_Insert is set to the local time, and only on insert.
               Case "Date_Insert".ToUpper
                 'strValue muss das Datumsformat der Zieldatenbank haben
-                strValue = clsGlobalFunctions.FormatDate(Now, _App.Database.OLEDBConnection, True)
+                strValue = Standard.Components.clsGlobalFunctions.FormatDate(Now, _App.Database.OLEDBConnection, True)
 
               Case "Date_Changed".ToUpper
                 If Not oRowDataset("Date_Changed") Is DBNull.Value Then
                   'strValue muss das Datumsformat der Zieldatenbank haben
                   vSaveDate = oRowDataset("Date_Changed")
-                  strValue = clsGlobalFunctions.FormatDate(vSaveDate, _App.Database.OLEDBConnection, True)
+                  strValue = Standard.Components.clsGlobalFunctions.FormatDate(vSaveDate, _App.Database.OLEDBConnection, True)
                 Else
                   strValue = "NULL"
                 End If
@@ -637,7 +637,7 @@ Public Class clsCloudFunctions
                 If Not oRowDataset("Date_Changed") Is DBNull.Value Then
                   'strValue muss das Datumsformat der Zieldatenbank haben
                   vSaveDate = oRowDataset("Date_Changed")
-                  strValue = clsGlobalFunctions.FormatDate(vSaveDate, _App.Database.OLEDBConnection, True)
+                  strValue = Standard.Components.clsGlobalFunctions.FormatDate(vSaveDate, _App.Database.OLEDBConnection, True)
                 Else
                   strValue = "NULL"
                 End If
@@ -909,7 +909,7 @@ Public Class clsCloudFunctions
                   ' its data type.
                   If C.ColumnName.ToUpper.StartsWith("GUID_") Then
                     'guids sind immer ohne führende und abschließende Hochkommata in den Cloudtabellen
-                    strValue = clsGlobalFunctions.FormatGUID(oRowDataset(C.ColumnName).ToString(), _App.Database.OLEDBConnection)
+                    strValue = Standard.Components.clsGlobalFunctions.FormatGUID(oRowDataset(C.ColumnName).ToString(), _App.Database.OLEDBConnection)
                   Else
                     ' C.DataType comes from the local probe table. A NULL goes into a Boolean
                     ' column as 0 and into any other column as NULL.
@@ -927,7 +927,7 @@ Public Class clsCloudFunctions
                         Case "Date".ToLower, "DateTime".ToLower, "Time".ToLower
                           If Not oRowDataset(C.ColumnName) Is DBNull.Value Then
                             vSaveDate = oRowDataset(C.ColumnName)
-                            strValue = clsGlobalFunctions.FormatDate(vSaveDate, _App.Database.OLEDBConnection, False)
+                            strValue = Standard.Components.clsGlobalFunctions.FormatDate(vSaveDate, _App.Database.OLEDBConnection, False)
                           Else
                             strValue = "NULL"
                           End If
@@ -939,16 +939,16 @@ Public Class clsCloudFunctions
                           strValue = FormatNumericValue(oRowDataset(C.ColumnName))
 
                         Case "guid".ToLower
-                          strValue = clsGlobalFunctions.FormatGUID(oRowDataset(C.ColumnName).ToString, _App.Database.OLEDBConnection)
+                          strValue = Standard.Components.clsGlobalFunctions.FormatGUID(oRowDataset(C.ColumnName).ToString, _App.Database.OLEDBConnection)
 
                         ' Int16 columns are treated as flags and formatted like Boolean columns.
                         Case "Boolean".ToLower, "Int16".ToLower
-                          strValue = clsGlobalFunctions.FormatBoolean(clsGlobalFunctions.NZ(oRowDataset(C.ColumnName), 0), _App.Database.OLEDBConnection)
+                          strValue = Standard.Components.clsGlobalFunctions.FormatBoolean(Standard.Components.clsGlobalFunctions.NZ(oRowDataset(C.ColumnName), 0), _App.Database.OLEDBConnection)
 
                         Case Else
                           ' IsUnicodeField decides per table and column how FormatValue writes the
                           ' text literal.
-                          strValue = clsGlobalFunctions.FormatValue(oRowDataset(C.ColumnName).ToString, True, False, "", _App.Database.DBMS, clsFunctions.IsUnicodeField(CloudTable.TableName, C.ColumnName))
+                          strValue = Standard.Components.clsGlobalFunctions.FormatValue(oRowDataset(C.ColumnName).ToString, True, False, "", _App.Database.DBMS, clsFunctions.IsUnicodeField(CloudTable.TableName, C.ColumnName))
                           If _App.Database.DBMS = 3 Then
                             ' Only for DBMS 3, a memo field whose formatted value exceeds 4000
                             ' characters is left out of the statement and handed to
@@ -958,7 +958,7 @@ Public Class clsCloudFunctions
                             ' upper-case names.
                             If MemoFields.Contains(C.ColumnName.ToUpper) AndAlso strValue.Length > 4000 Then
                               strValue = DeleteMarker
-                              _App.NetObjects.Functions.OracleUpdateCLOB_Add(CloudTable.TableName, C.ColumnName, oRowDataset(C.ColumnName).ToString().Replace("'", "''"), CloudTable.GUID_FieldName & " = " & clsGlobalFunctions.FormatGUID(clsGlobalFunctions.NZ(oRowDataset(CloudTable.GUID_FieldName).ToString(), ""), _App.Database.OLEDBConnection))
+                              _App.NetObjects.Functions.OracleUpdateCLOB_Add(CloudTable.TableName, C.ColumnName, oRowDataset(C.ColumnName).ToString().Replace("'", "''"), CloudTable.GUID_FieldName & " = " & Standard.Components.clsGlobalFunctions.FormatGUID(Standard.Components.clsGlobalFunctions.NZ(oRowDataset(CloudTable.GUID_FieldName).ToString(), ""), _App.Database.OLEDBConnection))
                             End If
                           End If
 
@@ -1114,22 +1114,22 @@ Public Class clsCloudFunctions
                 Select Case CloudWorkModus
                   Case clsEnums.eCloudWorkModus.Import
                     If CloudTable.CloudTable = eCloudTables.tblImporte Then
-                      strValue = clsGlobalFunctions.FormatGUID(oRowDataset(C.ColumnName).ToString, _App.Database.OLEDBConnection)
+                      strValue = Standard.Components.clsGlobalFunctions.FormatGUID(oRowDataset(C.ColumnName).ToString, _App.Database.OLEDBConnection)
                     Else
                       strValue = DeleteMarker
                     End If
                   Case clsEnums.eCloudWorkModus.Sync
-                    strValue = clsGlobalFunctions.FormatGUID(oRowDataset(C.ColumnName).ToString, _App.Database.OLEDBConnection)
+                    strValue = Standard.Components.clsGlobalFunctions.FormatGUID(oRowDataset(C.ColumnName).ToString, _App.Database.OLEDBConnection)
                 End Select
 
               ' Without CanSyncUser, the owner of an existing row stays unchanged.
               Case "GUID_User".ToUpper
                 Select Case CloudTable.CloudTable
                   Case eCloudTables.tblUser
-                    strValue = clsGlobalFunctions.FormatGUID(oRowDataset(C.ColumnName).ToString, _App.Database.OLEDBConnection)
+                    strValue = Standard.Components.clsGlobalFunctions.FormatGUID(oRowDataset(C.ColumnName).ToString, _App.Database.OLEDBConnection)
                   Case Else
                     If CanSyncUser Then
-                      strValue = clsGlobalFunctions.FormatGUID(oRowDataset(C.ColumnName).ToString, _App.Database.OLEDBConnection)
+                      strValue = Standard.Components.clsGlobalFunctions.FormatGUID(oRowDataset(C.ColumnName).ToString, _App.Database.OLEDBConnection)
                     Else
                       strValue = DeleteMarker
                     End If
@@ -1155,7 +1155,7 @@ Public Class clsCloudFunctions
                 Else
                   If Not oRowDataset("Date_Service") Is DBNull.Value Then
                     vSaveDate = oRowDataset("Date_Service")
-                    strValue = clsGlobalFunctions.FormatDate(vSaveDate, _App.Database.OLEDBConnection, True)
+                    strValue = Standard.Components.clsGlobalFunctions.FormatDate(vSaveDate, _App.Database.OLEDBConnection, True)
                   Else
                     strValue = "NULL"
                   End If
@@ -1169,7 +1169,7 @@ Public Class clsCloudFunctions
               Case "Anzahl".ToUpper
                 Select Case CloudTable.CloudTable
                   Case eCloudTables.tblDaten, eCloudTables.tblLiteratur
-                    If Not IsNumber(clsGlobalFunctions.NZ(oRowDataset("Anzahl_Min"), "")) Then
+                    If Not IsNumber(Standard.Components.clsGlobalFunctions.NZ(oRowDataset("Anzahl_Min"), "")) Then
                       'relevant und aufbereitete Feldinhalte sind mit bereits korrekten Hochkommata versehen
                       strValue = "'" & oRowDataset("Anzahl").ToString().Replace("'", "''") & "'"
                     Else
@@ -1190,7 +1190,7 @@ Public Class clsCloudFunctions
                 If Not oRowDataset("Date_Changed") Is DBNull.Value Then
                   vSaveDate = oRowDataset("Date_Changed")
 
-                  strValue = clsGlobalFunctions.FormatDate(vSaveDate, _App.Database.OLEDBConnection, True)
+                  strValue = Standard.Components.clsGlobalFunctions.FormatDate(vSaveDate, _App.Database.OLEDBConnection, True)
                 Else
                   strValue = "NULL"
                 End If
@@ -1199,7 +1199,7 @@ Public Class clsCloudFunctions
                 If Not oRowDataset("Date_Changed") Is DBNull.Value Then
                   'strValue muss das Datumsformat der Zieldatenbank haben
                   vSaveDate = oRowDataset("Date_Changed")
-                  strValue = clsGlobalFunctions.FormatDate(vSaveDate, _App.Database.OLEDBConnection, True)
+                  strValue = Standard.Components.clsGlobalFunctions.FormatDate(vSaveDate, _App.Database.OLEDBConnection, True)
                 Else
                   strValue = "NULL"
                 End If
@@ -1462,7 +1462,7 @@ Public Class clsCloudFunctions
                 If oDataset.Tables(0).Columns.Contains(C.ColumnName) Then
                   If C.ColumnName.ToUpper.StartsWith("GUID_") Then
                     'guids sind immer ohne führende und abschließende Hochkommata in den Cloudtabellen
-                    strValue = clsGlobalFunctions.FormatGUID(oRowDataset(C.ColumnName).ToString(), _App.Database.OLEDBConnection)
+                    strValue = Standard.Components.clsGlobalFunctions.FormatGUID(oRowDataset(C.ColumnName).ToString(), _App.Database.OLEDBConnection)
                   Else
                     If oRowDataset(C.ColumnName) Is DBNull.Value Then
                       'nicht definierte Felder müssen einen Wert erhalten
@@ -1478,7 +1478,7 @@ Public Class clsCloudFunctions
                         Case "Date".ToLower, "DateTime".ToLower, "Time".ToLower
                           If Not oRowDataset(C.ColumnName) Is DBNull.Value Then
                             vSaveDate = oRowDataset(C.ColumnName)
-                            strValue = clsGlobalFunctions.FormatDate(vSaveDate, _App.Database.OLEDBConnection, False)
+                            strValue = Standard.Components.clsGlobalFunctions.FormatDate(vSaveDate, _App.Database.OLEDBConnection, False)
                           Else
                             strValue = "NULL"
                           End If
@@ -1490,20 +1490,20 @@ Public Class clsCloudFunctions
                           strValue = FormatNumericValue(oRowDataset(C.ColumnName))
 
                         Case "guid".ToLower
-                          strValue = clsGlobalFunctions.FormatGUID(oRowDataset(C.ColumnName).ToString, _App.Database.OLEDBConnection)
+                          strValue = Standard.Components.clsGlobalFunctions.FormatGUID(oRowDataset(C.ColumnName).ToString, _App.Database.OLEDBConnection)
 
                         Case "Boolean".ToLower, "Int16".ToLower
-                          strValue = clsGlobalFunctions.FormatBoolean(clsGlobalFunctions.NZ(oRowDataset(C.ColumnName), 0), _App.Database.OLEDBConnection)
+                          strValue = Standard.Components.clsGlobalFunctions.FormatBoolean(Standard.Components.clsGlobalFunctions.NZ(oRowDataset(C.ColumnName), 0), _App.Database.OLEDBConnection)
 
                         Case Else
-                          strValue = clsGlobalFunctions.FormatValue(oRowDataset(C.ColumnName).ToString, True, False, "", _App.Database.DBMS, clsFunctions.IsUnicodeField(CloudTable.TableName, C.ColumnName))
+                          strValue = Standard.Components.clsGlobalFunctions.FormatValue(oRowDataset(C.ColumnName).ToString, True, False, "", _App.Database.DBMS, clsFunctions.IsUnicodeField(CloudTable.TableName, C.ColumnName))
 
                           'Befindet sich das Memofeld in der Liste von memofeldern, die im Update selbst nicht berücksichtigt werden können, wird nur geprüft, ob der bearbeitete String länger als 4000 Zeichen ist.
 
                           If _App.Database.DBMS = 3 Then
                             If MemoFields.Contains(C.ColumnName.ToUpper) AndAlso strValue.Length > 4000 Then
                               strValue = DeleteMarker
-                              _App.NetObjects.Functions.OracleUpdateCLOB_Add(CloudTable.TableName, C.ColumnName, oRowDataset(C.ColumnName).ToString().Replace("'", "''"), CloudTable.GUID_FieldName & " = " & clsGlobalFunctions.FormatGUID(clsGlobalFunctions.NZ(oRowDataset(CloudTable.GUID_FieldName).ToString(), ""), _App.Database.OLEDBConnection))
+                              _App.NetObjects.Functions.OracleUpdateCLOB_Add(CloudTable.TableName, C.ColumnName, oRowDataset(C.ColumnName).ToString().Replace("'", "''"), CloudTable.GUID_FieldName & " = " & Standard.Components.clsGlobalFunctions.FormatGUID(Standard.Components.clsGlobalFunctions.NZ(oRowDataset(CloudTable.GUID_FieldName).ToString(), ""), _App.Database.OLEDBConnection))
                             End If
                           End If
                       End Select
@@ -1529,9 +1529,9 @@ Public Class clsCloudFunctions
           Next
 
           ' The row is matched by its GUID in TargetTable, which may be tblTrash.
-          strValue = clsGlobalFunctions.NZ(oRowDataset(CloudTable.GUID_FieldName).ToString, "")
+          strValue = Standard.Components.clsGlobalFunctions.NZ(oRowDataset(CloudTable.GUID_FieldName).ToString, "")
 
-          StrFields.Append(" WHERE " & CloudTable.GUID_FieldName & " = " & clsGlobalFunctions.FormatGUID(strValue, _App.Database.OLEDBConnection))
+          StrFields.Append(" WHERE " & CloudTable.GUID_FieldName & " = " & Standard.Components.clsGlobalFunctions.FormatGUID(strValue, _App.Database.OLEDBConnection))
 
           strQuery = StrFields.ToString
 
@@ -1587,27 +1587,27 @@ Public Class clsCloudFunctions
             ' For tblGeometrie, every detail table must have a column named like
             ' CloudTable.GUID_FieldName.
             Case eCloudTables.tblFFHBewertung
-              _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "DELETE FROM tblFFHBewertung WHERE " & CloudTable.GUID_FieldName & "=" & clsGlobalFunctions.FormatGUID(DeleteGUID, _App.Database.OLEDBConnection), CommandTimeOut, _App.Database.OLEDBTransaction, False)
+              _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "DELETE FROM tblFFHBewertung WHERE " & CloudTable.GUID_FieldName & "=" & Standard.Components.clsGlobalFunctions.FormatGUID(DeleteGUID, _App.Database.OLEDBConnection), CommandTimeOut, _App.Database.OLEDBTransaction, False)
             Case eCloudTables.tblFFHLRTBewertung
-              _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "DELETE FROM tblFFHLRTBewertungArten WHERE " & CloudTable.GUID_FieldName & "=" & clsGlobalFunctions.FormatGUID(DeleteGUID, _App.Database.OLEDBConnection), CommandTimeOut, _App.Database.OLEDBTransaction, False)
-              _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "DELETE FROM tblFFHLRTBewertung WHERE " & CloudTable.GUID_FieldName & "=" & clsGlobalFunctions.FormatGUID(DeleteGUID, _App.Database.OLEDBConnection), CommandTimeOut, _App.Database.OLEDBTransaction, False)
+              _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "DELETE FROM tblFFHLRTBewertungArten WHERE " & CloudTable.GUID_FieldName & "=" & Standard.Components.clsGlobalFunctions.FormatGUID(DeleteGUID, _App.Database.OLEDBConnection), CommandTimeOut, _App.Database.OLEDBTransaction, False)
+              _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "DELETE FROM tblFFHLRTBewertung WHERE " & CloudTable.GUID_FieldName & "=" & Standard.Components.clsGlobalFunctions.FormatGUID(DeleteGUID, _App.Database.OLEDBConnection), CommandTimeOut, _App.Database.OLEDBTransaction, False)
 
             ' An observation may sit in tblDaten or in tblTrash, so both are cleared.
             Case eCloudTables.tblDaten
-              _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "DELETE FROM tblDaten WHERE " & CloudTable.GUID_FieldName & "=" & clsGlobalFunctions.FormatGUID(DeleteGUID, _App.Database.OLEDBConnection), CommandTimeOut, _App.Database.OLEDBTransaction, False)
-              _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "DELETE FROM tblTrash WHERE " & CloudTable.GUID_FieldName & "=" & clsGlobalFunctions.FormatGUID(DeleteGUID, _App.Database.OLEDBConnection), CommandTimeOut, _App.Database.OLEDBTransaction, False)
+              _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "DELETE FROM tblDaten WHERE " & CloudTable.GUID_FieldName & "=" & Standard.Components.clsGlobalFunctions.FormatGUID(DeleteGUID, _App.Database.OLEDBConnection), CommandTimeOut, _App.Database.OLEDBTransaction, False)
+              _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "DELETE FROM tblTrash WHERE " & CloudTable.GUID_FieldName & "=" & Standard.Components.clsGlobalFunctions.FormatGUID(DeleteGUID, _App.Database.OLEDBConnection), CommandTimeOut, _App.Database.OLEDBTransaction, False)
 
             Case eCloudTables.tblGeometrie
-              _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "DELETE FROM tblGeometrieDetails WHERE " & CloudTable.GUID_FieldName & "=" & clsGlobalFunctions.FormatGUID(DeleteGUID, _App.Database.OLEDBConnection), CommandTimeOut, _App.Database.OLEDBTransaction, False)
-              _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "DELETE FROM tblGeometrieOrtstypen WHERE " & CloudTable.GUID_FieldName & "=" & clsGlobalFunctions.FormatGUID(DeleteGUID, _App.Database.OLEDBConnection), CommandTimeOut, _App.Database.OLEDBTransaction, False)
-              _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "DELETE FROM tblGeometrieShapeData WHERE " & CloudTable.GUID_FieldName & "=" & clsGlobalFunctions.FormatGUID(DeleteGUID, _App.Database.OLEDBConnection), CommandTimeOut, _App.Database.OLEDBTransaction, False)
-              _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "DELETE FROM tblGeometrieTimeLine WHERE " & CloudTable.GUID_FieldName & "=" & clsGlobalFunctions.FormatGUID(DeleteGUID, _App.Database.OLEDBConnection), CommandTimeOut, _App.Database.OLEDBTransaction, False)
-              _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "DELETE FROM tblGeometrieJournal WHERE " & CloudTable.GUID_FieldName & "=" & clsGlobalFunctions.FormatGUID(DeleteGUID, _App.Database.OLEDBConnection), CommandTimeOut, _App.Database.OLEDBTransaction, False)
-              _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "DELETE FROM tblGeometrieRegionMapping WHERE " & CloudTable.GUID_FieldName & "=" & clsGlobalFunctions.FormatGUID(DeleteGUID, _App.Database.OLEDBConnection), CommandTimeOut, _App.Database.OLEDBTransaction, False)
-              _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "DELETE FROM tblGeometrie WHERE " & CloudTable.GUID_FieldName & "=" & clsGlobalFunctions.FormatGUID(DeleteGUID, _App.Database.OLEDBConnection), CommandTimeOut, _App.Database.OLEDBTransaction, False)
+              _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "DELETE FROM tblGeometrieDetails WHERE " & CloudTable.GUID_FieldName & "=" & Standard.Components.clsGlobalFunctions.FormatGUID(DeleteGUID, _App.Database.OLEDBConnection), CommandTimeOut, _App.Database.OLEDBTransaction, False)
+              _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "DELETE FROM tblGeometrieOrtstypen WHERE " & CloudTable.GUID_FieldName & "=" & Standard.Components.clsGlobalFunctions.FormatGUID(DeleteGUID, _App.Database.OLEDBConnection), CommandTimeOut, _App.Database.OLEDBTransaction, False)
+              _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "DELETE FROM tblGeometrieShapeData WHERE " & CloudTable.GUID_FieldName & "=" & Standard.Components.clsGlobalFunctions.FormatGUID(DeleteGUID, _App.Database.OLEDBConnection), CommandTimeOut, _App.Database.OLEDBTransaction, False)
+              _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "DELETE FROM tblGeometrieTimeLine WHERE " & CloudTable.GUID_FieldName & "=" & Standard.Components.clsGlobalFunctions.FormatGUID(DeleteGUID, _App.Database.OLEDBConnection), CommandTimeOut, _App.Database.OLEDBTransaction, False)
+              _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "DELETE FROM tblGeometrieJournal WHERE " & CloudTable.GUID_FieldName & "=" & Standard.Components.clsGlobalFunctions.FormatGUID(DeleteGUID, _App.Database.OLEDBConnection), CommandTimeOut, _App.Database.OLEDBTransaction, False)
+              _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "DELETE FROM tblGeometrieRegionMapping WHERE " & CloudTable.GUID_FieldName & "=" & Standard.Components.clsGlobalFunctions.FormatGUID(DeleteGUID, _App.Database.OLEDBConnection), CommandTimeOut, _App.Database.OLEDBTransaction, False)
+              _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "DELETE FROM tblGeometrie WHERE " & CloudTable.GUID_FieldName & "=" & Standard.Components.clsGlobalFunctions.FormatGUID(DeleteGUID, _App.Database.OLEDBConnection), CommandTimeOut, _App.Database.OLEDBTransaction, False)
             ' TargetTable is CloudTable.TableName here; only tblDaten can switch it to tblTrash.
             Case Else
-              _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "DELETE FROM " & TargetTable & " WHERE " & CloudTable.GUID_FieldName & "=" & clsGlobalFunctions.FormatGUID(DeleteGUID, _App.Database.OLEDBConnection), CommandTimeOut, _App.Database.OLEDBTransaction, False)
+              _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "DELETE FROM " & TargetTable & " WHERE " & CloudTable.GUID_FieldName & "=" & Standard.Components.clsGlobalFunctions.FormatGUID(DeleteGUID, _App.Database.OLEDBConnection), CommandTimeOut, _App.Database.OLEDBTransaction, False)
 
 
           End Select
@@ -1622,9 +1622,9 @@ Public Class clsCloudFunctions
                   If Not oRowDataset("Date_Service") Is DBNull.Value Then
                     vSaveDate = oRowDataset("Date_Service")
 
-                    strValue = clsGlobalFunctions.FormatDate(vSaveDate, _App.Database.OLEDBConnection, False)
+                    strValue = Standard.Components.clsGlobalFunctions.FormatDate(vSaveDate, _App.Database.OLEDBConnection, False)
 
-                    strKey = clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Wert", "tblParameter", "ID_Parameter=" & CloudTable.ID_Parameter, CommandTimeOut, _App.Database.OLEDBTransaction), "")
+                    strKey = Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Wert", "tblParameter", "ID_Parameter=" & CloudTable.ID_Parameter, CommandTimeOut, _App.Database.OLEDBTransaction), "")
 
                     ' The stored ticks only move forward: a larger stored value is kept. A missing
                     ' or non-numeric value leads to an INSERT instead of an UPDATE.
@@ -1660,18 +1660,18 @@ Public Class clsCloudFunctions
       Try
         Select Case CloudTable.CloudTable
           Case eCloudTables.tblDaten
-            If Not clsGlobalFunctions.GUID_Empty(DeleteGUID) AndAlso DoDeleteData Then
+            If Not Standard.Components.clsGlobalFunctions.GUID_Empty(DeleteGUID) AndAlso DoDeleteData Then
               'Löschen aus den Zusatztabellen -> nur wenn DoDeleteData = True!
               If DoDeleteDS Then
                 'Daten gelöscht
                 If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection,
                                                  "*",
                                                  "tblDaten",
-                                                 "GUID_Daten=" & clsGlobalFunctions.FormatGUID(DeleteGUID, _App.Database.OLEDBConnection),
+                                                 "GUID_Daten=" & Standard.Components.clsGlobalFunctions.FormatGUID(DeleteGUID, _App.Database.OLEDBConnection),
                                                  CommandTimeOut, _App.Database.OLEDBTransaction, False) > 0 Then
                   oBeobachtung = New clsBeobachtung(_App, DeleteGUID)
                   oBeobachtung.Delete(True)
-                ElseIf _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblTrash", "GUID_Daten=" & clsGlobalFunctions.FormatGUID(DeleteGUID, _App.Database.OLEDBConnection), CommandTimeOut, _App.Database.OLEDBTransaction, False) > 0 Then
+                ElseIf _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblTrash", "GUID_Daten=" & Standard.Components.clsGlobalFunctions.FormatGUID(DeleteGUID, _App.Database.OLEDBConnection), CommandTimeOut, _App.Database.OLEDBTransaction, False) > 0 Then
                   oBeobachtung = New clsBeobachtung(_App, DeleteGUID)
                   oBeobachtung.Delete(True)
                 End If
@@ -1680,7 +1680,7 @@ Public Class clsCloudFunctions
                 If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection,
                                                  "*",
                                                  "tblDaten",
-                                                 "GUID_Daten=" & clsGlobalFunctions.FormatGUID(DeleteGUID, _App.Database.OLEDBConnection),
+                                                 "GUID_Daten=" & Standard.Components.clsGlobalFunctions.FormatGUID(DeleteGUID, _App.Database.OLEDBConnection),
                                                  CommandTimeOut, _App.Database.OLEDBTransaction, False) > 0 Then
                   oBeobachtung = New clsBeobachtung(_App, DeleteGUID)
                   oBeobachtung.Flag_Trash = True
@@ -1691,7 +1691,7 @@ Public Class clsCloudFunctions
                 If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection,
                                                  "*",
                                                  "tblTrash",
-                                                 "GUID_Daten=" & clsGlobalFunctions.FormatGUID(DeleteGUID, _App.Database.OLEDBConnection),
+                                                 "GUID_Daten=" & Standard.Components.clsGlobalFunctions.FormatGUID(DeleteGUID, _App.Database.OLEDBConnection),
                                                  CommandTimeOut, _App.Database.OLEDBTransaction, False) > 0 Then
                   oBeobachtung = New clsBeobachtung(_App, DeleteGUID)
                   oBeobachtung.Flag_Trash = False
@@ -1709,7 +1709,7 @@ Public Class clsCloudFunctions
       ' This copies the saved lock type back. It runs only for rows that reached this point.
       If CanDisableLockStatus AndAlso DoUpdate Then
         'LockStatus zurücksetzen
-        _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_LockType=ID_LockType_Tmp WHERE GUID_Item=" & clsGlobalFunctions.FormatGUID(DeleteGUID, _App.Database.OLEDBConnection), CommandTimeOut, _App.Database.OLEDBTransaction, False)
+        _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_LockType=ID_LockType_Tmp WHERE GUID_Item=" & Standard.Components.clsGlobalFunctions.FormatGUID(DeleteGUID, _App.Database.OLEDBConnection), CommandTimeOut, _App.Database.OLEDBTransaction, False)
       End If
 
     Next
@@ -1789,9 +1789,9 @@ Public Class clsCloudFunctions
         ' tblBeobachterMapping hangs on GUID_ParentBeobachter instead of Parent_GUID_FieldName.
         Select Case CloudDependentTable.CloudDependentTable
           Case clsCloudTables.eCloudDependentTables.tblBeobachterMapping
-            GUID_Daten = clsGlobalFunctions.NZ(oRow("GUID_ParentBeobachter").ToString, "")
+            GUID_Daten = Standard.Components.clsGlobalFunctions.NZ(oRow("GUID_ParentBeobachter").ToString, "")
           Case Else
-            GUID_Daten = clsGlobalFunctions.NZ(oRow(CloudDependentTable.Parent_GUID_FieldName).ToString, "")
+            GUID_Daten = Standard.Components.clsGlobalFunctions.NZ(oRow(CloudDependentTable.Parent_GUID_FieldName).ToString, "")
         End Select
 
         Select Case CloudDependentTable.CloudDependentTable
@@ -1804,12 +1804,12 @@ Public Class clsCloudFunctions
             If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection,
                                              "*",
                                              "tblTrash",
-                                             "GUID_Daten=" & clsGlobalFunctions.FormatGUID(GUID_Daten, _App.Database.OLEDBConnection),
+                                             "GUID_Daten=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Daten, _App.Database.OLEDBConnection),
                                              CommandTimeOut, _App.Database.OLEDBTransaction) = 0 AndAlso
                _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection,
                                              "GUID_Daten",
                                              "tblDaten",
-                                             "GUID_Daten=" & clsGlobalFunctions.FormatGUID(GUID_Daten, _App.Database.OLEDBConnection),
+                                             "GUID_Daten=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Daten, _App.Database.OLEDBConnection),
                                              CommandTimeOut, _App.Database.OLEDBTransaction) = 0 Then
               Continue For
             End If
@@ -1820,7 +1820,7 @@ Public Class clsCloudFunctions
             If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection,
                                              "*",
                                              TargetTable,
-                                             CloudDependentTable.Parent_GUID_FieldName & "=" & clsGlobalFunctions.FormatGUID(GUID_Daten, _App.Database.OLEDBConnection),
+                                             CloudDependentTable.Parent_GUID_FieldName & "=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Daten, _App.Database.OLEDBConnection),
                                              CommandTimeOut, _App.Database.OLEDBTransaction) = 0 Then
               'ungültige Zuweisung; Eltern nicht vorhanden: Skip
               Continue For
@@ -1831,7 +1831,7 @@ Public Class clsCloudFunctions
         ' The GUID is formatted before the duplicate check, so the list compares formatted values.
         ' For example, three child rows of two parents give two list entries.
         If GUID_Daten.Trim = "" Then Continue For
-        GUID_Daten = clsGlobalFunctions.FormatGUID(GUID_Daten, _App.Database.OLEDBConnection)
+        GUID_Daten = Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Daten, _App.Database.OLEDBConnection)
 
         'Nur eine GUID hinzufügen
         If GUID_DatenList.Contains(GUID_Daten) Then Continue For
@@ -1895,7 +1895,7 @@ Public Class clsCloudFunctions
             lID = _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection,
                                                 "*",
                                                 CloudDependentTable.TableName,
-                                                "GUID_Bewertung=" & clsGlobalFunctions.FormatGUID(oRow("GUID_Bewertung").ToString(), _App.Database.OLEDBConnection) & " AND ID_LRTArt=" & FormatNumericValue(oRow("ID_LRTArt")),
+                                                "GUID_Bewertung=" & Standard.Components.clsGlobalFunctions.FormatGUID(oRow("GUID_Bewertung").ToString(), _App.Database.OLEDBConnection) & " AND ID_LRTArt=" & FormatNumericValue(oRow("ID_LRTArt")),
                                                 CommandTimeOut, _App.Database.OLEDBTransaction)
             If lID > 0 Then Continue For
           ' The same rule applies, matched by GUID_Ort and ID_Ortstyp.
@@ -1904,7 +1904,7 @@ Public Class clsCloudFunctions
             lID = _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection,
                                                 "*",
                                                 CloudDependentTable.TableName,
-                                                "GUID_Ort=" & clsGlobalFunctions.FormatGUID(oRow("GUID_Ort").ToString(), _App.Database.OLEDBConnection) & " AND ID_Ortstyp=" & FormatNumericValue(oRow("ID_Ortstyp")),
+                                                "GUID_Ort=" & Standard.Components.clsGlobalFunctions.FormatGUID(oRow("GUID_Ort").ToString(), _App.Database.OLEDBConnection) & " AND ID_Ortstyp=" & FormatNumericValue(oRow("ID_Ortstyp")),
                                                 CommandTimeOut, _App.Database.OLEDBTransaction)
             If lID > 0 Then Continue For
           Case Else
@@ -1914,9 +1914,9 @@ Public Class clsCloudFunctions
               lID = _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection,
                                                   "*",
                                                   CloudDependentTable.TableName,
-                                                  CloudDependentTable.GUID_FieldName.Trim & "=" & clsGlobalFunctions.FormatGUID(oRow(CloudDependentTable.GUID_FieldName).ToString(), _App.Database.OLEDBConnection),
+                                                  CloudDependentTable.GUID_FieldName.Trim & "=" & Standard.Components.clsGlobalFunctions.FormatGUID(oRow(CloudDependentTable.GUID_FieldName).ToString(), _App.Database.OLEDBConnection),
                                                   CommandTimeOut, _App.Database.OLEDBTransaction)
-              strDaten = CloudDependentTable.GUID_FieldName & "=" & clsGlobalFunctions.FormatGUID(oRow(CloudDependentTable.GUID_FieldName).ToString(), _App.Database.OLEDBConnection)
+              strDaten = CloudDependentTable.GUID_FieldName & "=" & Standard.Components.clsGlobalFunctions.FormatGUID(oRow(CloudDependentTable.GUID_FieldName).ToString(), _App.Database.OLEDBConnection)
             Else
               lID = _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection,
                                                   "*",
@@ -1961,7 +1961,7 @@ Public Class clsCloudFunctions
               Case Else
                 If oDataset.Tables(0).Columns.Contains(C.ColumnName) Then
                   If C.ColumnName.ToUpper.StartsWith("GUID_") Then
-                    strValue = clsGlobalFunctions.FormatGUID(oRow(C.ColumnName).ToString(), _App.Database.OLEDBConnection)
+                    strValue = Standard.Components.clsGlobalFunctions.FormatGUID(oRow(C.ColumnName).ToString(), _App.Database.OLEDBConnection)
                   Else
                     If oRow(C.ColumnName) Is DBNull.Value Then
                       'nicht definierte Felder müssen einen Wert erhalten
@@ -1977,7 +1977,7 @@ Public Class clsCloudFunctions
                         Case "Date".ToLower, "DateTime".ToLower, "Time".ToLower
                           If Not oRow(C.ColumnName) Is DBNull.Value Then
                             vSaveDate = oRow(C.ColumnName)
-                            strValue = clsGlobalFunctions.FormatDate(vSaveDate, _App.Database.OLEDBConnection, False)
+                            strValue = Standard.Components.clsGlobalFunctions.FormatDate(vSaveDate, _App.Database.OLEDBConnection, False)
                           Else
                             strValue = "NULL"
                           End If
@@ -1989,13 +1989,13 @@ Public Class clsCloudFunctions
                           strValue = FormatNumericValue(oRow(C.ColumnName))
 
                         Case "guid".ToLower
-                          strValue = clsGlobalFunctions.FormatGUID(oRow(C.ColumnName).ToString, _App.Database.OLEDBConnection)
+                          strValue = Standard.Components.clsGlobalFunctions.FormatGUID(oRow(C.ColumnName).ToString, _App.Database.OLEDBConnection)
 
                         Case "Boolean".ToLower, "Int16".ToLower
-                          strValue = clsGlobalFunctions.FormatBoolean(clsGlobalFunctions.NZ(oRow(C.ColumnName), 0), _App.Database.OLEDBConnection)
+                          strValue = Standard.Components.clsGlobalFunctions.FormatBoolean(Standard.Components.clsGlobalFunctions.NZ(oRow(C.ColumnName), 0), _App.Database.OLEDBConnection)
 
                         Case Else
-                          strValue = clsGlobalFunctions.FormatValue(oRow(C.ColumnName).ToString, True, False, "", _App.Database.DBMS, clsFunctions.IsUnicodeField(CloudDependentTable.TableName, C.ColumnName))
+                          strValue = Standard.Components.clsGlobalFunctions.FormatValue(oRow(C.ColumnName).ToString, True, False, "", _App.Database.DBMS, clsFunctions.IsUnicodeField(CloudDependentTable.TableName, C.ColumnName))
 
                           'Befindet sich das Memofeld in der Liste von memofeldern, die im Update selbst nicht berücksichtigt werden können, wird nur geprüft, ob der bearbeitete String länger als 4000 Zeichen ist.
 
@@ -2049,7 +2049,7 @@ Public Class clsCloudFunctions
               Case Else
                 If oDataset.Tables(0).Columns.Contains(C.ColumnName) Then
                   If C.ColumnName.ToUpper.StartsWith("GUID_") Then
-                    strValue = clsGlobalFunctions.FormatGUID(oRow(C.ColumnName).ToString(), _App.Database.OLEDBConnection)
+                    strValue = Standard.Components.clsGlobalFunctions.FormatGUID(oRow(C.ColumnName).ToString(), _App.Database.OLEDBConnection)
                   Else
                     If oRow(C.ColumnName) Is DBNull.Value Then
                       'nicht definierte Felder müssen einen Wert erhalten
@@ -2065,7 +2065,7 @@ Public Class clsCloudFunctions
                         Case "Date".ToLower, "DateTime".ToLower, "Time".ToLower
                           If Not oRow(C.ColumnName) Is DBNull.Value Then
                             vSaveDate = oRow(C.ColumnName)
-                            strValue = clsGlobalFunctions.FormatDate(vSaveDate, _App.Database.OLEDBConnection, False)
+                            strValue = Standard.Components.clsGlobalFunctions.FormatDate(vSaveDate, _App.Database.OLEDBConnection, False)
                           Else
                             strValue = "NULL"
                           End If
@@ -2077,13 +2077,13 @@ Public Class clsCloudFunctions
                           strValue = FormatNumericValue(oRow(C.ColumnName))
 
                         Case "guid".ToLower
-                          strValue = clsGlobalFunctions.FormatGUID(oRow(C.ColumnName).ToString, _App.Database.OLEDBConnection)
+                          strValue = Standard.Components.clsGlobalFunctions.FormatGUID(oRow(C.ColumnName).ToString, _App.Database.OLEDBConnection)
 
                         Case "Boolean".ToLower, "Int16".ToLower
-                          strValue = clsGlobalFunctions.FormatBoolean(clsGlobalFunctions.NZ(oRow(C.ColumnName), 0), _App.Database.OLEDBConnection)
+                          strValue = Standard.Components.clsGlobalFunctions.FormatBoolean(Standard.Components.clsGlobalFunctions.NZ(oRow(C.ColumnName), 0), _App.Database.OLEDBConnection)
 
                         Case Else
-                          strValue = clsGlobalFunctions.FormatValue(oRow(C.ColumnName).ToString, True, False, "", _App.Database.DBMS, clsFunctions.IsUnicodeField(CloudDependentTable.TableName, C.ColumnName))
+                          strValue = Standard.Components.clsGlobalFunctions.FormatValue(oRow(C.ColumnName).ToString, True, False, "", _App.Database.DBMS, clsFunctions.IsUnicodeField(CloudDependentTable.TableName, C.ColumnName))
 
                           'Befindet sich das Memofeld in der Liste von memofeldern, die im Update selbst nicht berücksichtigt werden können, wird nur geprüft, ob der bearbeitete String länger als 4000 Zeichen ist.
 
@@ -2114,12 +2114,12 @@ Public Class clsCloudFunctions
           ' The UPDATE uses the same key as the existence check above.
           Select Case CloudDependentTable.CloudDependentTable
             Case clsCloudTables.eCloudDependentTables.tblFFHLRTBewertungArten
-              strQueryMain.Append(" WHERE GUID_Bewertung=" & clsGlobalFunctions.FormatGUID(oRow("GUID_Bewertung").ToString(), _App.Database.OLEDBConnection) & " AND ID_LRTArt=" & FormatNumericValue(oRow("ID_LRTArt")))
+              strQueryMain.Append(" WHERE GUID_Bewertung=" & Standard.Components.clsGlobalFunctions.FormatGUID(oRow("GUID_Bewertung").ToString(), _App.Database.OLEDBConnection) & " AND ID_LRTArt=" & FormatNumericValue(oRow("ID_LRTArt")))
             Case clsCloudTables.eCloudDependentTables.tblGeometrieOrtstypen
-              strQueryMain.Append(" WHERE GUID_Ort=" & clsGlobalFunctions.FormatGUID(oRow("GUID_Ort").ToString(), _App.Database.OLEDBConnection) & " AND ID_Ortstyp=" & FormatNumericValue(oRow("ID_Ortstyp")))
+              strQueryMain.Append(" WHERE GUID_Ort=" & Standard.Components.clsGlobalFunctions.FormatGUID(oRow("GUID_Ort").ToString(), _App.Database.OLEDBConnection) & " AND ID_Ortstyp=" & FormatNumericValue(oRow("ID_Ortstyp")))
             Case Else
               If CloudDependentTable.GUID_FieldName.Trim <> "" Then
-                strQueryMain.Append(" WHERE " & CloudDependentTable.GUID_FieldName.Trim & "=" & clsGlobalFunctions.FormatGUID(oRow(CloudDependentTable.GUID_FieldName).ToString(), _App.Database.OLEDBConnection))
+                strQueryMain.Append(" WHERE " & CloudDependentTable.GUID_FieldName.Trim & "=" & Standard.Components.clsGlobalFunctions.FormatGUID(oRow(CloudDependentTable.GUID_FieldName).ToString(), _App.Database.OLEDBConnection))
               Else
                 strQueryMain.Append(" WHERE " & CloudDependentTable.ID_FieldName.Trim & "=" & FormatNumericValue(oRow(CloudDependentTable.ID_FieldName)))
               End If

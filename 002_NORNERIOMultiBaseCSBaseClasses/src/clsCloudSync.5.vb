@@ -39,13 +39,13 @@ Partial Class clsCloudSync
                 ' Each database has its own row-limit syntax. All four branches fetch at most 100
                 ' rows (ROWNUM < 101 in Oracle).
                 Select Case _App.Database.DBMS
-                    Case eDBMS.Oracle
+                    Case eDBMS.eOracle
                         oDatasetDataIDs = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT GUID_DR AS GUID_DR FROM tblDeletedRecords WHERE (Flag_InService IS NULL OR Flag_InService=0) AND ROWNUM < 101", Me._CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 
-                    Case eDBMS.MySQL
+                    Case eDBMS.eMySQL
                         oDatasetDataIDs = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT GUID_DR AS GUID_DR FROM tblDeletedRecords WHERE (Flag_InService IS NULL OR Flag_InService=0) LIMIT 100", Me._CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 
-                    Case eDBMS.AccessOLEDB
+                    Case eDBMS.eAccess
                         oDatasetDataIDs = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT TOP (100) GUID_DR FROM tblDeletedRecords WHERE Flag_InService IS NULL OR Flag_InService=0", Me._CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 
                     Case Else
@@ -250,12 +250,12 @@ Partial Class clsCloudSync
                             'Zuerst Abfrage ausführen, sofern Flag Flag_DownloadQuery =1
                             If CloudTable.HasFlagDownloadQuery Then
                                 Select Case _App.Database.DBMS
-                                    Case eDBMS.Oracle
+                                    Case eDBMS.eOracle
                                         LogDeb = "SELECT " & CloudTable.GUID_FieldName & " AS " & CloudTable.GUID_FieldName &
                                             " FROM " & CloudTable.TableName & " WHERE Flag_Service=1 AND Flag_DownloadQuery=1 AND Date_Service_Download < " &
                                             NORNERIO.Standard.Components.clsGlobalFunctions.FormatDate(MaxDateDownload, _App.Database.OLEDBConnection, True) & " AND ROWNUM < 101"
 
-                                    Case eDBMS.MySQL
+                                    Case eDBMS.eMySQL
                                         LogDeb = "SELECT " & CloudTable.GUID_FieldName & " AS " & CloudTable.GUID_FieldName &
                                             " FROM " & CloudTable.TableName & " WHERE Flag_Service=1 AND Flag_DownloadQuery=1 AND Date_Service_Download < " &
                                             NORNERIO.Standard.Components.clsGlobalFunctions.FormatDate(MaxDateDownload, _App.Database.OLEDBConnection, True) & " LIMIT 100"

@@ -18,11 +18,6 @@ Partial Public Class clsCloudSync
 	Implements IDisposable
 
 #Region "Private Felder"
-	Private _App As clsApplication
-	Private _CloudTables As clsCloudTables
-	Private _IsStopped As Boolean
-	Private _CommandTimeOut As Integer
-	Private _CloudModus As eCloudModus
 
 #End Region
 

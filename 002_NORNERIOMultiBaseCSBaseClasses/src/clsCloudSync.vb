@@ -360,7 +360,7 @@ Partial Public Class clsCloudSync
         ' ServicePointManager holds this callback for the whole AppDomain. It therefore
         ' decides certificate checks for every HTTPS request in the process, not only for this
         ' sync.
-        System.Net.ServicePointManager.ServerCertificateValidationCallback = AddressOf clsGlobalFunctions.ValidateCertificate
+        System.Net.ServicePointManager.ServerCertificateValidationCallback = AddressOf Standard.Components.clsGlobalFunctions.ValidateCertificate
 
         _SyncStatus = eSyncStatus.NoAction
 
@@ -393,7 +393,7 @@ Partial Public Class clsCloudSync
         If IsCheckWebConnection Then
             ' Checked only when IsCheckWebConnection is set. Without a connection it returns
             ' -96 and never calls the login check.
-            If Not clsGlobalFunctions.CheckWebConnection(Proxy, CloudService.ServerURL) Then
+            If Not Standard.Components.clsGlobalFunctions.CheckWebConnection(Proxy, CloudService.ServerURL) Then
                 ErrMsg = "Es ist keine Internetverbindung vorhanden."
                 Return -96
             End If
@@ -555,7 +555,7 @@ Partial Public Class clsCloudSync
         End If
         ' Runs after the open, so an unrecognised connection is rejected with -5 before any
         ' data changes.
-        If clsGlobalFunctions.DBMS(_App.Database.OLEDBConnection) = eDBMS.eUnknown Then
+        If Standard.Components.clsGlobalFunctions.DBMS(_App.Database.OLEDBConnection) = eDBMS.eUnbekannt Then
             LogError("Das Datenbanksystem wird nicht unterstützt.", "DoWork", -5)
             SyncStop()
             Exit Sub
@@ -645,11 +645,11 @@ Partial Public Class clsCloudSync
                 sTable = _Tabellen.Table(x).TableName
 
                 If _App.NetObjects.Access.ExistField(_App.Database.OLEDBConnection, sTable, "Date_Create", _App.Database.OLEDBTransaction) Then
-                    _App.NetObjects.Access.UpdateFieldValue(_App.Database.OLEDBConnection, sTable, "Date_Create", clsGlobalFunctions.FormatDate(Now, _App.Database.OLEDBConnection, False), "Date_Create IS NULL", 2500, 0, _App.Database.OLEDBTransaction, Nothing, True)
+                    _App.NetObjects.Access.UpdateFieldValue(_App.Database.OLEDBConnection, sTable, "Date_Create", Standard.Components.clsGlobalFunctions.FormatDate(Now, _App.Database.OLEDBConnection, False), "Date_Create IS NULL", 2500, 0, _App.Database.OLEDBTransaction, Nothing, True)
                 End If
 
                 If _App.NetObjects.Access.ExistField(_App.Database.OLEDBConnection, sTable, "Date_Changed", _App.Database.OLEDBTransaction) Then
-                    _App.NetObjects.Access.UpdateFieldValue(_App.Database.OLEDBConnection, sTable, "Date_Changed", clsGlobalFunctions.FormatDate(Now, _App.Database.OLEDBConnection, False), "Date_Changed IS NULL", 2500, 0, _App.Database.OLEDBTransaction, Nothing, True)
+                    _App.NetObjects.Access.UpdateFieldValue(_App.Database.OLEDBConnection, sTable, "Date_Changed", Standard.Components.clsGlobalFunctions.FormatDate(Now, _App.Database.OLEDBConnection, False), "Date_Changed IS NULL", 2500, 0, _App.Database.OLEDBTransaction, Nothing, True)
                 End If
             Next
 
@@ -684,7 +684,7 @@ Partial Public Class clsCloudSync
             ' nothing. The loop ends because flagged rows no longer match Flag_Service=0.
             Do
                 ErrCode = _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblRegionen " &
-                                                         "SET Flag_Service=" & clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & ",Date_Service_Upload = NULL " &
+                                                         "SET Flag_Service=" & Standard.Components.clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & ",Date_Service_Upload = NULL " &
                                                          "WHERE GUID_Region IN (SELECT DISTINCT GUID_Parent FROM tblRegionen WHERE Flag_Service=1) AND Flag_Service=0", _CommandTimeOut, _App.Database.OLEDBTransaction, True)
             Loop While ErrCode > 0
         Catch ex As Exception
@@ -703,7 +703,7 @@ Partial Public Class clsCloudSync
             ' them, so their own ancestors are not reached through them.
             Do
                 ErrCode = _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblGeometrie " &
-                                                         "SET Flag_Service=" & clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & ",Date_Service_Upload = NULL " &
+                                                         "SET Flag_Service=" & Standard.Components.clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & ",Date_Service_Upload = NULL " &
                                                          "WHERE GUID_Ort IN (SELECT DISTINCT GUID_Parent FROM tblGeometrie WHERE Flag_Service=1) AND Flag_Service=0 AND NOT GUID_Ort IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=2 AND ID_Locktype>0)", _CommandTimeOut, _App.Database.OLEDBTransaction, True)
             Loop While ErrCode > 0
         Catch ex As Exception

@@ -149,7 +149,7 @@ Partial Public Class clsComboBoxDatasets
                 ' The two branches differ only in how the scientific name and author are
                 ' concatenated.
                 Select Case Application.Database.DBMS
-                    Case Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+                    Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
                         SQL = "SELECT A.ID_Art AS ID_Art, Art_Deutsch AS Art_Deutsch, Art_Wissenschaftlich AS Art_Wissenschaftlich, Art_Subgenus AS Art_Subgenus, Art_wissenschaftlich || ' ' || Autor AS Art_Wissenschaftlich_Autor, " &
                                 "Art_User AS Art_User, Autor AS Autor, ID_Kategorie AS ID_Kategorie, ID_Gruppe AS ID_Gruppe, Flag_Visible AS Flag_Visible, Synonyme AS andere_Schreibweisen, " &
                                 "wwSysCode AS wwSysCode, Art_Kuerzel AS Art_Kuerzel, SysCode AS SysCode, BfN_Code AS BfNCode, " &
@@ -211,7 +211,7 @@ Partial Public Class clsComboBoxDatasets
                 ' lists only the direct, non-deleted children of that place.
                 If GUID_Equal(_GUID_Parent, "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}") Then
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.MSSQLServer, Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
                             ' Unless _IncludeDisabled is set, rows with ID_Verwendung of -2 or
                             ' lower are hidden. Rows with -1 or with no value are kept.
                             If _IncludeDisabled = False Then sWhere = " AND (ID_Verwendung > -2 OR ID_Verwendung IS NULL)"
@@ -235,7 +235,7 @@ Partial Public Class clsComboBoxDatasets
                             ' Oracle gets the union without ORDER BY. All other systems in this
                             ' branch sort by place name.
                             Select Case Application.Database.DBMS
-                                Case Enums.eDBMS.Oracle
+                                Case Enums.eDBMS.eOracle
                                 Case Else
                                     sb.Append("ORDER BY A.Ortsbezeichnung")
                             End Select
@@ -244,7 +244,7 @@ Partial Public Class clsComboBoxDatasets
                             NORNERIO.Standard.Components.clsGlobalFunctions.ReplaceAsStatements(sb, Application.Database.OLEDBConnection)
                             SQL = sb.ToString
 
-                        Case Enums.eDBMS.MySQL
+                        Case Enums.eDBMS.eMySQL
                             If _IncludeDisabled = False Then sWhere = " AND (A.ID_Verwendung > -2 OR A.ID_Verwendung IS NULL)"
                             sb.Append("SELECT A.GUID_Ort,A.GUID_Parent, A.Ortsbezeichnung, A.Synonyme, A.Nummer, A.Flag_Group, ")
                             sb.Append("A.Geometrietyp,A.ID_Verwendung,'' AS [SynonymeNummer],A.ID_LockType AS LockedItems, A.ID_Owner AS ID_Owner, A.ID_Ort_FFH_BFN AS ID_Ort_FFH_BFN ")
@@ -268,7 +268,7 @@ Partial Public Class clsComboBoxDatasets
                     End Select
                 Else
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.MySQL
+                        Case Enums.eDBMS.eMySQL
                             If _IncludeDisabled = False Then sWhere = " AND (ID_Verwendung > -2 OR ID_Verwendung IS NULL)"
                             sb.Append("SELECT GUID_Ort AS 'GUID_Ort', Ortsbezeichnung AS 'Ortsbezeichnung', Synonyme AS 'Synonyme', " &
                                       "Nummer AS 'Nummer', Flag_Group AS 'Flag_Group', Geometrietyp AS 'Geometrietyp',ID_Verwendung AS 'ID_Verwendung','' AS 'SynonymeNummer'," &
@@ -297,7 +297,7 @@ Partial Public Class clsComboBoxDatasets
                 ' name.
                 If GUID_Equal(_GUID_Parent, "{B877B9FE-96F0-418F-8913-5F29EF85C2CB}") Then
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.MSSQLServer, Enums.eDBMS.Oracle
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eOracle
                             sb.Append("SELECT A.* FROM (")
                             ' As for places: regions whose parent is missing from the table,
                             ' except children of the fixed GUID, united with regions that have no
@@ -309,14 +309,14 @@ Partial Public Class clsComboBoxDatasets
                             Select Case Application.Database.DBMS
                                 ' Oracle is again left unsorted. The other systems order the union
                                 ' by region name.
-                                Case Enums.eDBMS.Oracle
+                                Case Enums.eDBMS.eOracle
                                 Case Else
                                     sb.Append("ORDER BY A.Region")
                             End Select
                             NORNERIO.Standard.Components.clsGlobalFunctions.ReplaceAsStatements(sb, Application.Database.OLEDBConnection)
                             SQL = sb.ToString
 
-                        Case Enums.eDBMS.MySQL
+                        Case Enums.eDBMS.eMySQL
                             sb.Append("SELECT A.GUID_Region,A.GUID_Parent, A.Region, A.Flag_Group, A.Flag_Valid, A.ID_Owner ")
                             sb.Append("FROM tblRegionen A ")
                             sb.Append("LEFT OUTER JOIN tblRegionen B ON A.GUID_Parent=B.GUID_Region ")
@@ -342,21 +342,21 @@ Partial Public Class clsComboBoxDatasets
                 End If
             Case eComboDatasetTyp.Formular_ID
                 Select Case Application.Database.DBMS
-                    Case Enums.eDBMS.Oracle
+                    Case Enums.eDBMS.eOracle
                         ' Oracle stores an empty string as NULL, so the other systems' test of
                         ' NULL-or-'' is written here as NVL(...,' ') against a single space. A
                         ' value that is exactly one space is filtered out as well.
                         SQL = "SELECT DISTINCT Formular_ID, 1 AS STDTableRow FROM tblDatenZusatz WHERE NOT NVL(Formular_ID,' ') = ' '"
-                    Case Enums.eDBMS.PostgreSQL
+                    Case Enums.eDBMS.ePostGreSQL
                         SQL = "SELECT DISTINCT Formular_ID, 1 AS STDTableRow FROM tblDatenZusatz WHERE NOT COALESCE(Formular_ID,'') = ''"
                     Case Else
                         SQL = "SELECT DISTINCT Formular_ID, 1 AS STDTableRow FROM tblDatenZusatz WHERE NOT ISNULL(Formular_ID,'') = ''"
                 End Select
             Case eComboDatasetTyp.Gewaesser
                 Select Case Application.Database.DBMS
-                    Case Enums.eDBMS.Oracle
+                    Case Enums.eDBMS.eOracle
                         SQL = "SELECT DISTINCT Gewaesser, 1 AS STDTableRow FROM tblGeometrie WHERE NOT NVL(Gewaesser,' ') = ' '"
-                    Case Enums.eDBMS.PostgreSQL
+                    Case Enums.eDBMS.ePostGreSQL
                         SQL = "SELECT DISTINCT Gewaesser, 1 AS STDTableRow FROM tblGeometrie WHERE NOT COALESCE(Gewaesser,'') = ''"
 
                     Case Else
@@ -364,13 +364,13 @@ Partial Public Class clsComboBoxDatasets
                 End Select
             Case eComboDatasetTyp.Region
                 Select Case Application.Database.DBMS
-                    Case Enums.eDBMS.Oracle
+                    Case Enums.eDBMS.eOracle
                         ' Region values are collected from both tblDaten and tblGeometrie. The
                         ' UNION and the outer DISTINCT leave each non-empty value once.
                         SQL = "SELECT DISTINCT A.Region, 1 AS STDTableRow FROM (" &
                               "SELECT DISTINCT Region FROM tblDaten UNION " &
                               "SELECT DISTINCT Region FROM tblGeometrie) A WHERE NOT NVL(A.Region,' ') = ' '"
-                    Case Enums.eDBMS.PostgreSQL
+                    Case Enums.eDBMS.ePostGreSQL
                         SQL = "SELECT DISTINCT A.Region, 1 AS STDTableRow FROM (" &
                               "SELECT DISTINCT Region FROM tblDaten UNION " &
                               "SELECT DISTINCT Region FROM tblGeometrie) A WHERE NOT COALESCE(A.Region,'') = ''"
@@ -382,9 +382,9 @@ Partial Public Class clsComboBoxDatasets
                 End Select
             Case eComboDatasetTyp.Quelle
                 Select Case Application.Database.DBMS
-                    Case Enums.eDBMS.Oracle
+                    Case Enums.eDBMS.eOracle
                         SQL = "SELECT DISTINCT Quelle, 1 AS STDTableRow FROM tblDaten WHERE NOT NVL(Quelle,' ') = ' '"
-                    Case Enums.eDBMS.PostgreSQL
+                    Case Enums.eDBMS.ePostGreSQL
                         SQL = "SELECT DISTINCT Quelle, 1 AS STDTableRow FROM tblDaten WHERE NOT COALESCE(Quelle,'') = ''"
                     Case Else
                         SQL = "SELECT DISTINCT Quelle, 1 AS STDTableRow FROM tblDaten WHERE NOT ISNULL(Quelle,'') = ''"
@@ -715,11 +715,11 @@ Partial Public Class clsComboBoxDatasets
                       "WHERE Flag_Deleted=0 AND NOT ID_UF IN (4,5,43,6,110)"
             Case eComboDatasetTyp.DatenDetailFieldsUser
                 Select Case Application.Database.DBMS
-                    Case Enums.eDBMS.Oracle
+                    Case Enums.eDBMS.eOracle
                         SQL = "SELECT DISTINCT UserItem AS UserItem FROM tblDetails WHERE NVL(ID_UF,0)=0"
-                    Case Enums.eDBMS.PostgreSQL
+                    Case Enums.eDBMS.ePostGreSQL
                         SQL = "SELECT DISTINCT UserItem AS UserItem FROM tblDetails WHERE COALESCE(ID_UF,0)=0"
-                    Case Enums.eDBMS.MSSQLServer
+                    Case Enums.eDBMS.eSQLServer
                         SQL = "SELECT DISTINCT UserItem AS UserItem FROM tblDetails WHERE ISNULL(ID_UF,0)=0"
                     Case Else
                         ' Access and MySQL do not share a two-argument NULL replacement with the
@@ -755,7 +755,7 @@ Partial Public Class clsComboBoxDatasets
                 SQL = "SELECT tblFFHLRT.ID_LRT AS ID_LRT,tblFFHLRT.Bezeichnung AS Bezeichnung, Flag_Deleted AS Flag_Deleted, CodeFFH AS CodeFFH, (SELECT COUNT(*) FROM tblFFHLRTBewertung WHERE tblFFHLRTBewertung.ID_LRT=tblFFHLRT.ID_LRT) AS Anzahl_Bewertungen, 1 AS STDTableRow FROM tblFFHLRT ORDER BY Bezeichnung"
             Case eComboDatasetTyp.Literatur
                 Select Case Application.Database.DBMS
-                    Case Enums.eDBMS.MSSQLServer, Enums.eDBMS.MySQL
+                    Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eMySQL
                         ' On these two systems Titel is cast to varchar(MAX) before sorting. The
                         ' other systems sort by the column as it is.
                         SQL = "SELECT tblLiteratur.GUID_Literatur AS GUID_Literatur,tblLiteratur.Titel AS Titel, tblLiteratur.Autor AS Autor, Flag_Deleted AS Flag_Deleted, Flag_Visible AS Flag_Visible, 1 AS STDTableRow FROM tblLiteratur ORDER BY CAST(Titel AS varchar(MAX))"
@@ -764,11 +764,11 @@ Partial Public Class clsComboBoxDatasets
                 End Select
             Case eComboDatasetTyp.BNatschG
                 Select Case Application.Database.DBMS
-                    Case Enums.eDBMS.Oracle
+                    Case Enums.eDBMS.eOracle
                         SQL = "SELECT DISTINCT BNatSchG AS Status,BNatschG AS StatusText, 1 AS STDTableRow FROM tblArten WHERE NVL(BNatSchG,' ') <> ' ' AND NOT tblArten.ID_Art IN (SELECT ID_Art_Old FROM tblDeletedArten WHERE Flag_Deleted=0)"
-                    Case Enums.eDBMS.PostgreSQL
+                    Case Enums.eDBMS.ePostGreSQL
                         SQL = "SELECT DISTINCT BNatSchG AS Status,BNatschG AS StatusText, 1 AS STDTableRow FROM tblArten WHERE COALESCE(BNatSchG,'') <> '' AND NOT tblArten.ID_Art IN (SELECT ID_Art_Old FROM tblDeletedArten WHERE Flag_Deleted=0)"
-                    Case Enums.eDBMS.MSSQLServer
+                    Case Enums.eDBMS.eSQLServer
                         SQL = "SELECT DISTINCT BNatSchG AS Status,BNatschG AS StatusText, 1 AS STDTableRow FROM tblArten WHERE ISNULL(BNatSchG,'') <> '' AND NOT tblArten.ID_Art IN (SELECT ID_Art_Old FROM tblDeletedArten WHERE Flag_Deleted=0)"
                     Case Else
                         ' The fallback spells out both the NULL test and the '' test, so no
@@ -778,11 +778,11 @@ Partial Public Class clsComboBoxDatasets
 
             Case eComboDatasetTyp.Natura2000
                 Select Case Application.Database.DBMS
-                    Case Enums.eDBMS.Oracle
+                    Case Enums.eDBMS.eOracle
                         SQL = "SELECT DISTINCT FFH AS Status,FFH AS StatusText, 1 AS STDTableRow FROM tblArten WHERE NVL(FFH,' ') <> ' ' AND NOT tblArten.ID_Art IN (SELECT ID_Art_Old FROM tblDeletedArten WHERE Flag_Deleted=0)"
-                    Case Enums.eDBMS.PostgreSQL
+                    Case Enums.eDBMS.ePostGreSQL
                         SQL = "SELECT DISTINCT FFH AS Status,FFH AS StatusText, 1 AS STDTableRow FROM tblArten WHERE COALESCE(FFH,'') <> '' AND NOT tblArten.ID_Art IN (SELECT ID_Art_Old FROM tblDeletedArten WHERE Flag_Deleted=0)"
-                    Case Enums.eDBMS.MSSQLServer
+                    Case Enums.eDBMS.eSQLServer
                         SQL = "SELECT DISTINCT FFH AS Status,FFH AS StatusText, 1 AS STDTableRow FROM tblArten WHERE ISNULL(FFH,'') <> '' AND NOT tblArten.ID_Art IN (SELECT ID_Art_Old FROM tblDeletedArten WHERE Flag_Deleted=0)"
                     Case Else
                         SQL = "SELECT DISTINCT FFH AS Status,FFH AS StatusText, 1 AS STDTableRow FROM tblArten WHERE NOT FFH IS NULL AND NOT FFH='' AND NOT tblArten.ID_Art IN (SELECT ID_Art_Old FROM tblDeletedArten WHERE Flag_Deleted=0)"
@@ -790,7 +790,7 @@ Partial Public Class clsComboBoxDatasets
             Case eComboDatasetTyp.RoteListe
                 sb.Clear()
                 Select Case Application.Database.DBMS
-                    Case Enums.eDBMS.Oracle
+                    Case Enums.eDBMS.eOracle
                         ' One SELECT per column RL20001 to RL20017, giving 17 in all, joined with
                         ' UNION. ID_Bundesland carries the loop number, so identical status texts
                         ' from different columns stay separate rows. Only duplicates within one
@@ -981,13 +981,13 @@ Partial Public Class clsComboBoxDatasets
             'temporär:
             If Application.Database.OLEDBConnection IsNot Nothing Then
                 Select Case Application.Database.DBMS
-                    Case Enums.eDBMS.Access
+                    Case Enums.eDBMS.eAccess
                         ' Statements here are written with "LEFT OUTER JOIN" and rewritten for
                         ' Access at this point. New joins must use that exact spelling to get the
                         ' rewrite.
                         SQL = SQL.Replace("LEFT OUTER JOIN", "LEFT JOIN")
 
-                    Case Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+                    Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
                         ' Oracle and PostgreSQL concatenate strings with || rather than +, so
                         ' every " + " with a space on each side is rewritten for them. This is not
                         ' limited to concatenation: an arithmetic addition written with those

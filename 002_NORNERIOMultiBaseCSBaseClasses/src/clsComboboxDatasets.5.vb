@@ -11,7 +11,6 @@ Partial Public Class clsComboBoxDatasets
     ''' </summary>
     Private _IncludeDisabled As Boolean = False
     Private _ID_Parent As Integer = 0
-    Public Property Application As clsApplication
     ''' <summary>
     ''' Per-type cache with at most one entry for each list type, since the key is the enum. The
     ''' dictionary is created with the instance and is never Nothing. Reading a type that has

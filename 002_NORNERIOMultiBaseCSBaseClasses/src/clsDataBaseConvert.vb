@@ -198,7 +198,7 @@ Public Class clsDataBaseConvert
                 ' On SQL Server a spatial index requires a clustered primary key on its table. The
                 ' GEOM indexes of tblDaten and tblTrash are therefore dropped before those keys,
                 ' and GEOM is indexed again at the end.
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLServer
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                     'delete  INDEX      
                     sIndexname = _App.NetObjects.Access.ExistIndex(_App.Database.OLEDBConnection, "tblDaten", "GEOM", 0, Nothing)
                     ' ExistIndex returns a blank name when no such index exists, and the drop is
@@ -452,7 +452,7 @@ Public Class clsDataBaseConvert
 
             ' Only SQL Server gets spatial indexes here. Other DBMS skip this step.
             Select Case _App.NetObjects.Access.DBMS(_App.Database.OLEDBConnection)
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLServer
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
 
                     ' A geometry spatial index on SQL Server requires a bounding box; this one
                     ' spans -10,000,000 to 10,000,000 on both axes. It must run after tblDaten and

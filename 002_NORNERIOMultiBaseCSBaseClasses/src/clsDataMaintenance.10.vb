@@ -133,7 +133,7 @@ Partial Public Class clsDataMaintenance
 
                'Dublettenprüfung
                Select Case DataBase.DBMS
-                   Case eDBMS.SQL_Server
+                   Case eDBMS.eSQLServer
                        ' MIN over a GUID column is done on its text form, and the cast width
                        ' differs per engine. Each run renumbers only the one row with the
                        ' smallest GUID text per duplicate group. Three rows sharing ID_Ort 7
@@ -144,21 +144,21 @@ Partial Public Class clsDataMaintenance
                                 "WHERE NOT GUID_Ort IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=2 AND ID_Locktype>0) " +
                                 "GROUP BY ID_Ort) A " +
                                 "WHERE A.Anzahl > 1"
-                   Case eDBMS.Oracle
+                   Case eDBMS.eOracle
                        strSQL = "SELECT A.ID_Ort AS ID_Ort,A.GUID_Ort AS GUID_Ort FROM " +
                                 "(SELECT MIN(ID_Ort) AS ID_Ort,COUNT(ID_Ort) AS Anzahl,MIN(CAST(GUID_Ort AS VARCHAR(38))) AS GUID_Ort " +
                                 "FROM tblGeometrie " +
                                 "WHERE NOT GUID_Ort IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=2 AND ID_Locktype>0) " +
                                 "GROUP BY ID_Ort) A " +
                                 "WHERE A.Anzahl > 1"
-                   Case eDBMS.PostgreSQL
+                   Case eDBMS.ePostGreSQL
                        strSQL = "SELECT A.ID_Ort AS ID_Ort,A.GUID_Ort AS GUID_Ort FROM " +
                                 "(SELECT MIN(ID_Ort) AS ID_Ort,COUNT(ID_Ort) AS Anzahl,MIN(CAST(GUID_Ort AS CHARACTER VARYING(36))) AS GUID_Ort " +
                                 "FROM tblGeometrie " +
                                 "WHERE NOT GUID_Ort IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=2 AND ID_Locktype>0) " +
                                 "GROUP BY ID_Ort) A " +
                                 "WHERE A.Anzahl > 1"
-                   Case eDBMS.SQL_Server_CE
+                   Case eDBMS.eSQLServerCompact
                        strSQL = "SELECT A.ID_Ort AS ID_Ort,A.GUID_Ort AS GUID_Ort FROM " +
                                 "(SELECT MIN(ID_Ort) AS ID_Ort,COUNT(ID_Ort) AS Anzahl,MIN(CAST(GUID_Ort AS NVARCHAR(36))) AS GUID_Ort " +
                                 "FROM tblGeometrie " +
@@ -206,7 +206,7 @@ Partial Public Class clsDataMaintenance
                lngCount = _App.NetObjects.Access.DCount(DataBase.OLEDBConnection, "*", "tblGeometrie", "NOT GUID_Ort IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=2 AND ID_Locktype>0) AND (xMinBBox IS NULL OR xMaxBBox IS NULL OR yMinBBox IS NULL OR yMaxBBox IS NULL)", DataBase.CommandTimeOut, DataBase.OLEDBTransaction, True)
                If lngCount > 0 Then
                    Select Case DataBase.DBMS
-                       Case eDBMS.SQL_Server
+                       Case eDBMS.eSQLServer
                            ' One progress step per batch of 5000. For example, 12000 rows gives
                            ' Floor(2.4) + 1 = 3 steps.
                            SetProgressData("Räumliche Ausdehnung der Orte wird zurückgesetzt... Bitte warten...", 0, CInt(Math.Floor(lngCount / 5000)) + 1, 0)
@@ -221,13 +221,13 @@ Partial Public Class clsDataMaintenance
                                ' Keeps the form responsive between batches.
                                System.Windows.Forms.Application.DoEvents()
                            Loop
-                       Case eDBMS.PostgreSQL
+                       Case eDBMS.ePostGreSQL
                            SetProgressData("Räumliche Ausdehnung der Orte wird zurückgesetzt... Bitte warten...", 0, CInt(Math.Floor(lngCount / 5000)) + 1, 0)
                            ' The value string carries the other three assignments, so all four
                            ' columns are set only if the helper writes it directly after
                            ' "xMinBBox=".
                            _App.NetObjects.Access.UpdateFieldValue(DataBase.OLEDBConnection, "tblGeometrie", "xMinBBox", "0,yMinBBox=0,xMaxBBox=0,yMaxBBox=0", "NOT GUID_Ort IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=2 AND ID_Locktype>0) AND (xMinBBox IS NULL OR xMaxBBox IS NULL OR yMinBBox IS NULL OR yMaxBBox IS NULL)", 5000, DataBase.CommandTimeOut, DataBase.OLEDBTransaction, Progress, False)
-                       Case eDBMS.Oracle
+                       Case eDBMS.eOracle
                            SetProgressData("Räumliche Ausdehnung der Orte wird zurückgesetzt... Bitte warten...", 0, CInt(Math.Floor(lngCount / 5000)) + 1, 0)
                            ' ROWNUM < 5001 limits each statement to 5000 rows, matching the SQL
                            ' Server batch size.

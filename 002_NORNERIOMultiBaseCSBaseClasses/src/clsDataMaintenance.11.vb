@@ -9,7 +9,6 @@ Partial Public Class clsDataMaintenance
 #End Region
 
 #Region "Properties"
-    Private WithEvents Application As clsApplication
 #End Region
 
 #Region "Private Functions"
@@ -63,12 +62,12 @@ Partial Public Class clsDataMaintenance
 
             Dim strSQL As String
             Select Case Me.DataBase.DBMS
-                Case eDBMS.Oracle
+                Case eDBMS.eOracle
                     ' Anzahl > 1 limits the result to keys that have more than one detail row.
                     strSQL = "SELECT * FROM (SELECT MIN(tblGeometrieDetails.ID_Zusatzinfo) AS ID_Zusatzinfo, MIN(CAST(tblGeometrieDetails.GUID_Ort AS VARCHAR(36))) AS GUID_Ort,COUNT(*) AS Anzahl FROM tblGeometrieDetails INNER JOIN tblGeometrieZusatzinfo ON tblGeometrieDetails.ID_Zusatzinfo=tblGeometrieZusatzinfo.ID_Zusatzinfo WHERE NOT GUID_Ort IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=2 AND ID_Locktype>0) AND tblGeometrieDetails.ID_Zusatzinfo > 0 AND ID_Datentyp <> 8 GROUP BY tblGeometrieDetails.GUID_Ort,tblGeometrieDetails.ID_Zusatzinfo) A WHERE (A.Anzahl > 1)"
-                Case eDBMS.PostgreSQL
+                Case eDBMS.ePostGreSQL
                     strSQL = "SELECT * FROM (SELECT MIN(tblGeometrieDetails.ID_Zusatzinfo) AS ID_Zusatzinfo, MIN(CAST(tblGeometrieDetails.GUID_Ort AS CHARACTER VARYING(36))) AS GUID_Ort,COUNT(*) AS Anzahl FROM tblGeometrieDetails INNER JOIN tblGeometrieZusatzinfo ON tblGeometrieDetails.ID_Zusatzinfo=tblGeometrieZusatzinfo.ID_Zusatzinfo WHERE NOT GUID_Ort IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=2 AND ID_Locktype>0) AND tblGeometrieDetails.ID_Zusatzinfo > 0 AND ID_Datentyp <> 8 GROUP BY tblGeometrieDetails.GUID_Ort,tblGeometrieDetails.ID_Zusatzinfo) A WHERE (A.Anzahl > 1)"
-                Case eDBMS.SQLServer
+                Case eDBMS.eSQLServer
                     strSQL = "SELECT * FROM (SELECT MIN(tblGeometrieDetails.ID_Zusatzinfo) AS ID_Zusatzinfo, MIN(CAST(tblGeometrieDetails.GUID_Ort AS NVARCHAR(36))) AS GUID_Ort,COUNT(*) AS Anzahl FROM tblGeometrieDetails INNER JOIN tblGeometrieZusatzinfo ON tblGeometrieDetails.ID_Zusatzinfo=tblGeometrieZusatzinfo.ID_Zusatzinfo WHERE NOT GUID_Ort IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=2 AND ID_Locktype>0) AND tblGeometrieDetails.ID_Zusatzinfo > 0 AND ID_Datentyp <> 8 GROUP BY tblGeometrieDetails.GUID_Ort,tblGeometrieDetails.ID_Zusatzinfo) A WHERE (A.Anzahl > 1)"
                 Case eDBMS.SQLAnywhere
                     strSQL = "SELECT * FROM (SELECT MIN(tblGeometrieDetails.ID_Zusatzinfo) AS ID_Zusatzinfo, MIN(CAST(tblGeometrieDetails.GUID_Ort AS VARCHAR(38))) AS GUID_Ort,COUNT(*) AS Anzahl FROM tblGeometrieDetails INNER JOIN tblGeometrieZusatzinfo ON tblGeometrieDetails.ID_Zusatzinfo=tblGeometrieZusatzinfo.ID_Zusatzinfo WHERE NOT GUID_Ort IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=2 AND ID_Locktype>0) AND tblGeometrieDetails.ID_Zusatzinfo > 0 AND ID_Datentyp <> 8 GROUP BY tblGeometrieDetails.GUID_Ort,tblGeometrieDetails.ID_Zusatzinfo) A WHERE (A.Anzahl > 1)"
@@ -139,11 +138,11 @@ Partial Public Class clsDataMaintenance
 
             'Nun die Pseudo-Datumswerte bereinigen
             Select Case DataBase.DBMS
-                Case eDBMS.Oracle
+                Case eDBMS.eOracle
                     strSQL = "SELECT * FROM (SELECT MIN(tblGeometrieDetails.ID_Zusatzinfo) AS ID_Zusatzinfo, MIN(CAST(tblGeometrieDetails.GUID_Ort AS VARCHAR(36))) AS GUID_Ort,COUNT(*) AS Anzahl FROM tblGeometrieDetails INNER JOIN tblGeometrieZusatzinfo ON tblGeometrieDetails.ID_Zusatzinfo=tblGeometrieZusatzinfo.ID_Zusatzinfo WHERE NOT GUID_Ort IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=2 AND ID_Locktype>0) AND tblGeometrieDetails.ID_Zusatzinfo > 0 AND ID_Datentyp = 8 GROUP BY tblGeometrieDetails.GUID_Ort,tblGeometrieDetails.ID_Zusatzinfo) A WHERE (A.Anzahl > 1)"
-                Case eDBMS.PostgreSQL
+                Case eDBMS.ePostGreSQL
                     strSQL = "SELECT * FROM (SELECT MIN(tblGeometrieDetails.ID_Zusatzinfo) AS ID_Zusatzinfo, MIN(CAST(tblGeometrieDetails.GUID_Ort AS CHARACTER VARYING(36))) AS GUID_Ort,COUNT(*) AS Anzahl FROM tblGeometrieDetails INNER JOIN tblGeometrieZusatzinfo ON tblGeometrieDetails.ID_Zusatzinfo=tblGeometrieZusatzinfo.ID_Zusatzinfo WHERE NOT GUID_Ort IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=2 AND ID_Locktype>0) AND tblGeometrieDetails.ID_Zusatzinfo > 0 AND ID_Datentyp = 8 GROUP BY tblGeometrieDetails.GUID_Ort,tblGeometrieDetails.ID_Zusatzinfo) A WHERE (A.Anzahl > 1)"
-                Case eDBMS.SQLServer
+                Case eDBMS.eSQLServer
                     strSQL = "SELECT * FROM (SELECT MIN(tblGeometrieDetails.ID_Zusatzinfo) AS ID_Zusatzinfo, MIN(CAST(tblGeometrieDetails.GUID_Ort AS NVARCHAR(36))) AS GUID_Ort,COUNT(*) AS Anzahl FROM tblGeometrieDetails INNER JOIN tblGeometrieZusatzinfo ON tblGeometrieDetails.ID_Zusatzinfo=tblGeometrieZusatzinfo.ID_Zusatzinfo WHERE NOT GUID_Ort IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=2 AND ID_Locktype>0) AND tblGeometrieDetails.ID_Zusatzinfo > 0 AND ID_Datentyp = 8 GROUP BY tblGeometrieDetails.GUID_Ort,tblGeometrieDetails.ID_Zusatzinfo) A WHERE (A.Anzahl > 1)"
                 Case eDBMS.SQLAnywhere
                     strSQL = "SELECT * FROM (SELECT MIN(tblGeometrieDetails.ID_Zusatzinfo) AS ID_Zusatzinfo, MIN(CAST(tblGeometrieDetails.GUID_Ort AS VARCHAR(38))) AS GUID_Ort,COUNT(*) AS Anzahl FROM tblGeometrieDetails INNER JOIN tblGeometrieZusatzinfo ON tblGeometrieDetails.ID_Zusatzinfo=tblGeometrieZusatzinfo.ID_Zusatzinfo WHERE NOT GUID_Ort IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=2 AND ID_Locktype>0) AND tblGeometrieDetails.ID_Zusatzinfo > 0 AND ID_Datentyp = 8 GROUP BY tblGeometrieDetails.GUID_Ort,tblGeometrieDetails.ID_Zusatzinfo) A WHERE (A.Anzahl > 1)"

@@ -298,7 +298,7 @@ Partial Public Class clsDataMaintenance
         ' On Oracle and PostgreSQL both sides are upper-cased, so matching ignores case. On other
         ' systems plain equality applies and case follows the database collation.
         Select Case DataBase.DBMS
-          Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle, NORNERIO.Standard.BaseClasses.Enums.eDBMS.PostgreSQL
+          Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle, NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
             'Durchsuchen nach Werten (SQL Unabhängig, Groß- kleinschreibung ist ohne Bedeutung)
             DataSet = _App.NetObjects.Access.GetDataSet(DataBase.OLEDBConnection, "SELECT GUID_Daten AS GUID_Daten FROM tblDetails WHERE UPPER(UserItem)=UPPER('" & Replace(OldItem, "'", "''") & "') AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)", DataBase.CommandTimeOut, False, DataBase.OLEDBTransaction)
           Case Else
@@ -319,7 +319,7 @@ Partial Public Class clsDataMaintenance
             If SqlQuery.Length >= DataBase.MaxQueryLength Or X = DataSet.Tables(0).Rows.Count - 1 Then
               'Make update und clear querystring
               Select Case DataBase.DBMS
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle, NORNERIO.Standard.BaseClasses.Enums.eDBMS.PostgreSQL
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle, NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                   'Umbenennen der Zusatzfelder (SQL Unabhängig, Groß- kleinschreibung ist ohne Bedeutung)
                   SqlUpdate = "UPDATE tblDetails SET UserItem='" & Replace(NewItem.Trim, "'", "''") & "' WHERE UPPER(UserItem)=UPPER('" & Replace(OldItem, "'", "''") & "') AND GUID_Daten IN (" & SqlQuery.ToString & ")"
                 Case Else

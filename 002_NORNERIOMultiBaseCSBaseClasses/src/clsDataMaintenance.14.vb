@@ -27,15 +27,15 @@ Partial Public Class clsDataMaintenance
             ' Only these three DBMS have queries below. Any other DBMS returns True, so it counts
             ' as done with no changes.
             Select Case _App.DataMaintenance_DB.DBMS
-                Case Enums.eDBMS.MSSQL
-                Case Enums.eDBMS.Oracle
-                Case Enums.eDBMS.PostGreSQL
+                Case Enums.eDBMS.eSQLServer
+                Case Enums.eDBMS.eOracle
+                Case Enums.eDBMS.ePostGreSQL
                 Case Else
                     Return True
             End Select
 
             Select Case _App.DataMaintenance_DB.DBMS
-                Case Enums.eDBMS.MSSQL
+                Case Enums.eDBMS.eSQLServer
                     sb.Append("SELECT A.* FROM (")
                     ' A missing time detail yields '', which never equals an HH:mm time. Records
                     ' without a detail are therefore always selected and get one inserted below.
@@ -49,7 +49,7 @@ Partial Public Class clsDataMaintenance
                     ' the same in all three dialect queries.
                     sb.Append("AND NOT tblDaten.GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE tblLockStatus.ID_LockType > 0)")
                     sb.Append(") A WHERE A.Uhrzeit <> RTRIM(LTRIM(A.Uhrzeit_Detail))")
-                Case Enums.eDBMS.PostGreSQL
+                Case Enums.eDBMS.ePostGreSQL
                     sb.Append("SELECT A.* FROM (")
                     sb.Append("SELECT tblDaten.GUID_Daten, TO_CHAR(Datum,'HH24:MI') AS Uhrzeit, COALESCE(tblDetails.Wert, '-1') AS Uhrzeit_Detail, tblDetails.GUID_Details AS GUID_Details ")
                     sb.Append("FROM tblDaten ")
@@ -58,7 +58,7 @@ Partial Public Class clsDataMaintenance
                     sb.Append("AND NOT tblDaten.GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE tblLockStatus.ID_LockType > 0)")
                     sb.Append(") A WHERE A.Uhrzeit <> RTRIM(LTRIM(A.Uhrzeit_Detail))")
 
-                Case Enums.eDBMS.Oracle
+                Case Enums.eDBMS.eOracle
                     sb.Append("SELECT A.* FROM (")
                     ' Oracle treats an empty string as NULL, so the fallback is '-1' and not ''.
                     ' This keeps a missing detail unequal to every HH:MI time, and the record
@@ -151,15 +151,15 @@ Partial Public Class clsDataMaintenance
             RaiseEvent LogAction("DoWork_UpdateUhrzeitDatumFromDetails: Start")
 
             Select Case _App.DataMaintenance_DB.DBMS
-                Case Enums.eDBMS.MSSQL
-                Case Enums.eDBMS.Oracle
-                Case Enums.eDBMS.PostGreSQL
+                Case Enums.eDBMS.eSQLServer
+                Case Enums.eDBMS.eOracle
+                Case Enums.eDBMS.ePostGreSQL
                 Case Else
                     Return True
             End Select
 
             Select Case _App.DataMaintenance_DB.DBMS
-                Case Enums.eDBMS.MSSQL
+                Case Enums.eDBMS.eSQLServer
                     sb.Append("SELECT A.* FROM (")
                     sb.Append("SELECT tblDaten.GUID_Daten AS GUID_Daten, tblDaten.Datum AS Datum, ISNULL(FORMAT(Datum,'HH:mm'),'') AS Uhrzeit, ISNULL(tblDetails.Wert, '') AS Uhrzeit_Detail ")
                     sb.Append("FROM tblDaten ")
@@ -169,7 +169,7 @@ Partial Public Class clsDataMaintenance
                     sb.Append("WHERE ISNULL(tblDetails.Wert, '') <> '' AND NOT Datum IS NULL ")
                     sb.Append("AND NOT tblDaten.GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE tblLockStatus.ID_LockType > 0)")
                     sb.Append(") A WHERE A.Uhrzeit <> RTRIM(LTRIM(A.Uhrzeit_Detail))")
-                Case Enums.eDBMS.PostGreSQL
+                Case Enums.eDBMS.ePostGreSQL
                     sb.Append("SELECT A.* FROM (")
                     sb.Append("SELECT tblDaten.GUID_Daten AS GUID_Daten, tblDaten.Datum AS Datum, COALESCE(TO_CHAR(Datum,'HH24:MI'),'-1') AS Uhrzeit, COALESCE(tblDetails.Wert, '-1') AS Uhrzeit_Detail ")
                     sb.Append("FROM tblDaten ")
@@ -178,7 +178,7 @@ Partial Public Class clsDataMaintenance
                     sb.Append("AND NOT tblDaten.GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE tblLockStatus.ID_LockType > 0)")
                     sb.Append(") A WHERE A.Uhrzeit <> RTRIM(LTRIM(A.Uhrzeit_Detail))")
 
-                Case Enums.eDBMS.Oracle
+                Case Enums.eDBMS.eOracle
                     sb.Append("SELECT A.* FROM (")
                     sb.Append("SELECT tblDaten.GUID_Daten AS GUID_Daten, tblDaten.Datum AS Datum, NVL(TO_CHAR(Datum,'HH24:MI'),'-1') AS Uhrzeit, NVL(tblDetails.Wert, '-1') AS Uhrzeit_Detail ")
                     sb.Append("FROM tblDaten ")
@@ -273,25 +273,25 @@ Partial Public Class clsDataMaintenance
         RaiseEvent LogAction("DoWork_DeleteUhrzeitFromDatum: Start")
 
         Select Case DataBase.DBMS
-            Case Enums.eDBMS.MSSQL
-            Case Enums.eDBMS.Oracle
-            Case Enums.eDBMS.PostGreSQL
+            Case Enums.eDBMS.eSQLServer
+            Case Enums.eDBMS.eOracle
+            Case Enums.eDBMS.ePostGreSQL
             Case Else
                 Return True
         End Select
 
         Select Case DataBase.DBMS
-            Case Enums.eDBMS.MSSQL
+            Case Enums.eDBMS.eSQLServer
                 'Jetzt wird die Uhrzeit vom Datum entfernt:
                 _App.NetObjects.Access.UpdateFieldValue(DataBase.OLEDBConnection, "tblDaten", "Datum", "CONVERT(DATE,FORMAT(Datum,'dd.MM.yyyy'),104)",
                 "DATEPART(hh, Datum) + DATEPART(n, Datum) > 0", 5000, DataBase.CommandTimeOut, DataBase.OLEDBTransaction, Me.Progress, False)
-            Case Enums.eDBMS.PostGreSQL
+            Case Enums.eDBMS.ePostGreSQL
                 ' The round trip through DD.MON.YYYY text drops the time part. Both conversions
                 ' run in one statement, so the month names match.
                 _App.NetObjects.Access.UpdateFieldValue(DataBase.OLEDBConnection, "tblDaten", "Datum", "TO_DATE(TO_CHAR(Datum,'DD.MON.YYYY'),'DD.MON.YYYY')",
                 "TO_CHAR(Datum, 'HH24:MI') <> '00:00'", 5000, DataBase.CommandTimeOut, DataBase.OLEDBTransaction, Me.Progress, False)
 
-            Case Enums.eDBMS.Oracle
+            Case Enums.eDBMS.eOracle
                 'Jetzt wird die Uhrzeit vom Datum entfernt:
                 _App.NetObjects.Access.UpdateFieldValue(DataBase.OLEDBConnection, "tblDaten", "Datum", "TO_DATE(TO_CHAR(Datum,'DD.MON.YYYY'),'DD.MON.YYYY')",
                 "TO_CHAR(Datum, 'HH24:MI') <> '00:00'", 5000, DataBase.CommandTimeOut, DataBase.OLEDBTransaction, Me.Progress, False)

@@ -9,10 +9,6 @@ Imports System.IO
 Imports System.Windows.Forms
 
 Partial Public Class clsDataMaintenance
-	''' <summary>
-	''' Registry section that stores the last export path of the SQL script.
-	''' </summary>
-	Private Const cRegistryName As String = "BaseClasses.clsDataMaintenance"
 
 #Region "CreateSQLEmptyDB"
 	Private Function DoWork_CreateSQLEmptyDB(ByVal IsLargeDB As Boolean) As Boolean
@@ -52,14 +48,14 @@ Partial Public Class clsDataMaintenance
 		For Each TableName As String In TableNames
 			If IsLargeDB Then
 				Select Case DataBase.DBMS
-					Case eDBMS.Oracle
+					Case eDBMS.eOracle
 						' Large-DB mode writes 20 batched deletes per table, so Oracle removes at
 						' most 20 × 9,999 = 199,980 rows per table and SQL Server at most 20 ×
 						' 5,000 = 100,000. Rows beyond that stay in the table.
 						For i = 0 To 19
 							objWriter.WriteLine("DELETE FROM " & TableName & " WHERE ROWNUM < 10000")
 						Next
-					Case eDBMS.SQLServer
+					Case eDBMS.eSQLServer
 						For i = 0 To 19
 							objWriter.WriteLine("DELETE TOP (5000) FROM " & TableName)
 						Next
@@ -76,11 +72,11 @@ Partial Public Class clsDataMaintenance
 		For Each TableName As String In TableNames
 			If IsLargeDB Then
 				Select Case DataBase.DBMS
-					Case eDBMS.Oracle
+					Case eDBMS.eOracle
 						For i = 0 To 19
 							objWriter.WriteLine("DELETE FROM " & TableName & " WHERE ROWNUM < 10000")
 						Next
-					Case eDBMS.SQLServer
+					Case eDBMS.eSQLServer
 						For i = 0 To 19
 							objWriter.WriteLine("DELETE TOP (5000) FROM " & TableName)
 						Next
@@ -146,7 +142,7 @@ Partial Public Class clsDataMaintenance
 			Dim ImageURL As String
 
 			If Not Progress Is Nothing Then
-				Progress.FooterText = clsGlobalFunctions.GetBundeslandName(Def.Bundesland) & ": " & Def.Layer & " wird geprüft"
+				Progress.FooterText = Standard.Components.clsGlobalFunctions.GetBundeslandName(Def.Bundesland) & ": " & Def.Layer & " wird geprüft"
 			End If
 
 			ImageURL = ""
@@ -160,7 +156,7 @@ Partial Public Class clsDataMaintenance
 					Case clsWMSService.eLayerType.WMTSOverlay
 						NewRow("LayerTyp") = "WMTS-Overlay"
 				End Select
-				NewRow("Bundesland") = clsGlobalFunctions.GetBundeslandName(Def.Bundesland)
+				NewRow("Bundesland") = Standard.Components.clsGlobalFunctions.GetBundeslandName(Def.Bundesland)
 				NewRow("LayerName") = Def.Layer
 				NewRow("Fehlermeldung") = Def.ImageErrorText.Trim
 				NewRow("BildURL") = Def.LastURL
@@ -253,7 +249,7 @@ Partial Public Class clsDataMaintenance
 				Dim Password As String
 				Dim CryptPassword As String
 				Password = .Value
-				CryptPassword = clsGlobalFunctions.Encrypt(Password)
+				CryptPassword = Standard.Components.clsGlobalFunctions.Encrypt(Password)
 				' The result is shown in a second dialog instance. The outer With block still
 				' refers to the first one.
 				inpDlg = New NORNERIO.Standard.Components.Forms.frmInputExt(_App.Version.AppTitle, "WMS/WMTS-Dienst Kennwort verschlüsseln", CryptPassword)
@@ -370,7 +366,7 @@ Partial Public Class clsDataMaintenance
 		If CancelRequested Then Return True
 
 		' Only SQL Server logs are shrunk, and every other DBMS returns success.
-		If DataBase.DBMS <> eDBMS.SQLServer Then Return True
+		If DataBase.DBMS <> eDBMS.eSQLServer Then Return True
 
 		RaiseEvent LogAction("DoWork_ReduceTransferProtokoll: Start")
 
@@ -382,17 +378,17 @@ Partial Public Class clsDataMaintenance
 			Dim DateiGroesseAfter As Long
 
 			' Log files under 50 MB are not shrunk.
-			If clsGlobalFunctions.NZ(drFiles("Dateigroesse"), 0) < 50 Then Continue For
+			If Standard.Components.clsGlobalFunctions.NZ(drFiles("Dateigroesse"), 0) < 50 Then Continue For
 
 			RaiseEvent LogAction("DoWork_ReduceTransferProtokoll: Transaktionsprotokoll wird verkleinert")
 			' Quotes in the file name are doubled so the N'...' literal stays intact. TRUNCATEONLY
 			' only releases free space at the end of the file and ignores the target size of 0.
-			_App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "DBCC SHRINKFILE(N'" & Replace(CStr(clsGlobalFunctions.NZ(drFiles("Dateiname"), "")), "'", "''") & "', 0, TRUNCATEONLY)", 0, Nothing, True)
+			_App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "DBCC SHRINKFILE(N'" & Replace(CStr(Standard.Components.clsGlobalFunctions.NZ(drFiles("Dateiname"), "")), "'", "''") & "', 0, TRUNCATEONLY)", 0, Nothing, True)
 
-			DateiGroesseAfter = clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(DataBase.OLEDBConnection, "size * 8 / 1024", "sys.database_files", "type_desc='LOG' AND name='" & Replace(CStr(clsGlobalFunctions.NZ(drFiles("Dateiname"), "")), "'", "''") & "'", 0, Nothing, True), 0)
+			DateiGroesseAfter = Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(DataBase.OLEDBConnection, "size * 8 / 1024", "sys.database_files", "type_desc='LOG' AND name='" & Replace(CStr(Standard.Components.clsGlobalFunctions.NZ(drFiles("Dateiname"), "")), "'", "''") & "'", 0, Nothing, True), 0)
 			' A size of 0 or NULL after the shrink is logged without the before and after figures.
 			If DateiGroesseAfter > 0 Then
-				RaiseEvent LogAction("DoWork_ReduceTransferProtokoll: Transaktionsprotokoll wurde verkleinert (" & clsGlobalFunctions.NZ(drFiles("Dateigroesse"), 0) & " MB -> " & DateiGroesseAfter & " MB)")
+				RaiseEvent LogAction("DoWork_ReduceTransferProtokoll: Transaktionsprotokoll wurde verkleinert (" & Standard.Components.clsGlobalFunctions.NZ(drFiles("Dateigroesse"), 0) & " MB -> " & DateiGroesseAfter & " MB)")
 			Else
 				RaiseEvent LogAction("DoWork_ReduceTransferProtokoll: Transaktionsprotokoll wurde verkleinert")
 			End If
@@ -409,7 +405,7 @@ Partial Public Class clsDataMaintenance
 		Select Case DataBase.DBMS
 			' Only these three DBMS have an index maintenance routine, and any other returns
 			' success.
-			Case eDBMS.Oracle, eDBMS.PostgreSQL, eDBMS.SQLServer
+			Case eDBMS.eOracle, eDBMS.ePostGreSQL, eDBMS.eSQLServer
 			Case Else
 				Return True
 		End Select
@@ -417,7 +413,7 @@ Partial Public Class clsDataMaintenance
 		Dim list As List(Of clsAccess.IndexesRebuildInfo)
 		Dim sqlStr As String
 		Select Case DataBase.DBMS
-			Case eDBMS.Oracle
+			Case eDBMS.eOracle
 				Dim Tables As New clsTables
 				RaiseEvent LogAction("DoWork_RefreshIndices: aktualisiere Statistiken")
 				' The progress range is the table count of clsTables, set before the Oracle
@@ -451,7 +447,7 @@ Partial Public Class clsDataMaintenance
 		End If
 
 		Select Case DataBase.DBMS
-			Case eDBMS.PostgreSQL
+			Case eDBMS.ePostGreSQL
 				For Each Info As clsAccess.IndexesRebuildInfo In list
 					If Not Progress Is Nothing Then
 						Progress.FooterText = Info.Tabelle & "." & Info.Index & " wird optimiert"
@@ -461,7 +457,7 @@ Partial Public Class clsDataMaintenance
 					_App.NetObjects.Access.Execute(DataBase.OLEDBConnection, sqlStr, 600, DataBase.OLEDBTransaction, False)
 					Call PerfomProgressStep()
 				Next
-			Case eDBMS.SQLServer
+			Case eDBMS.eSQLServer
 				For Each Info As clsAccess.IndexesRebuildInfo In list
 					If Not Progress Is Nothing Then
 						Progress.FooterText = Info.Tabelle & "." & Info.Index & " wird optimiert"
@@ -473,7 +469,7 @@ Partial Public Class clsDataMaintenance
 					_App.NetObjects.Access.Execute(DataBase.OLEDBConnection, sqlStr, 600, DataBase.OLEDBTransaction, False)
 					Call PerfomProgressStep()
 				Next
-			Case eDBMS.Oracle
+			Case eDBMS.eOracle
 				For Each Info As clsAccess.IndexesRebuildInfo In list
 					If Not Progress Is Nothing Then
 						Progress.FooterText = Info.Tabelle & "." & Info.Index & " wird optimiert"
@@ -499,7 +495,7 @@ Partial Public Class clsDataMaintenance
 		Dim UserCount As Integer
 		Dim DoReset As Boolean = True
 
-		UserCount = CType(clsGlobalFunctions.NZ(_App.Database.DCount("*", "tblUser", ""), 0), Integer)
+		UserCount = CType(Standard.Components.clsGlobalFunctions.NZ(_App.Database.DCount("*", "tblUser", ""), 0), Integer)
 
 		' An empty tblUser means there is no admin to reset, so CreateAdmin is called with DoReset
 		' = False.

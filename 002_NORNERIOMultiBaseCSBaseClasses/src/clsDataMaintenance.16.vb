@@ -10,10 +10,6 @@ Partial Public Class clsDataMaintenance
 
 #Region "Klassen-Member für Register"
 
-    ''' <summary>
-    ''' Section under which this class stores the last chosen Access file.
-    ''' </summary>
-    Private Const cRegistryName As String = "BaseClasses.clsDataMaintenance"
 
 #End Region
 
@@ -279,32 +275,32 @@ Partial Public Class clsDataMaintenance
 
         Select Case lvi.Tag
             Case eClearRegistry.Suchfilter
-                _App.NetObjects.Registry.DeleteSubKey(clsRegistry.eRegistryType.CurrentUser,
+                _App.NetObjects.Registry.DeleteSubKey(clsRegistry.eRegistryType.HKEY_CURRENT_USER,
                                                       "SOFTWARE\melrevik GmbH\MultiBaseCS\FormSettings",
                                                       "Assistents.frmAssiGeometryFilter")
             Case eClearRegistry.ShapdateiErzeugen
-                _App.NetObjects.Registry.DeleteSubKey(clsRegistry.eRegistryType.CurrentUser,
+                _App.NetObjects.Registry.DeleteSubKey(clsRegistry.eRegistryType.HKEY_CURRENT_USER,
                                                       "SOFTWARE\melrevik GmbH\MultiBaseCS\FormSettings",
                                                       "Assistents.frmAssiShapeExport")
             ' This removes the whole application branch, including FormSettings and Settings,
             ' so it covers all the other options.
             Case eClearRegistry.AlleEinstellungen
-                _App.NetObjects.Registry.DeleteSubKey(clsRegistry.eRegistryType.CurrentUser,
+                _App.NetObjects.Registry.DeleteSubKey(clsRegistry.eRegistryType.HKEY_CURRENT_USER,
                                                       "SOFTWARE\melrevik GmbH",
                                                       "MultiBaseCS")
 
             Case eClearRegistry.nurFormPositionen
-                _App.NetObjects.Registry.DeleteSubKey(clsRegistry.eRegistryType.CurrentUser,
+                _App.NetObjects.Registry.DeleteSubKey(clsRegistry.eRegistryType.HKEY_CURRENT_USER,
                                                       "SOFTWARE\melrevik GmbH\MultiBaseCS",
                                                       "FormSettings")
 
             Case eClearRegistry.nurNutzereinstellungen
-                _App.NetObjects.Registry.DeleteSubKey(clsRegistry.eRegistryType.CurrentUser,
+                _App.NetObjects.Registry.DeleteSubKey(clsRegistry.eRegistryType.HKEY_CURRENT_USER,
                                                       "SOFTWARE\melrevik GmbH\MultiBaseCS",
                                                       "Settings")
 
             Case eClearRegistry.nurFilterung
-                _App.NetObjects.Registry.DeleteSubKey(clsRegistry.eRegistryType.CurrentUser,
+                _App.NetObjects.Registry.DeleteSubKey(clsRegistry.eRegistryType.HKEY_CURRENT_USER,
                                                       "SOFTWARE\melrevik GmbH\MultiBaseCS\FormSettings",
                                                       "UserControls.Beobachtungen_List")
 

@@ -127,7 +127,7 @@ Partial Public Class clsDataMaintenance
         If Not f.ReplaceInfos Then
             'Kommentar: Nur Daten filtern die kein Merkmal haben
             Select Case Me.DataBase.DBMS
-                Case Enums.eDBMS.SqlServer '2
+                Case Enums.eDBMS.eSQLServer '2
                     Select Case f.DataBaseField
                         Case clsEnums.eShapeInfoImportField.Biotop
                             sbFilterWHere.Append(" AND ISNULL(tblDaten.Biotop,'')=''")
@@ -147,7 +147,7 @@ Partial Public Class clsDataMaintenance
                     End Select
 
 
-                Case Enums.eDBMS.Oracle '3
+                Case Enums.eDBMS.eOracle '3
 
                     Select Case f.DataBaseField
                         Case clsEnums.eShapeInfoImportField.Biotop
@@ -162,7 +162,7 @@ Partial Public Class clsDataMaintenance
                             sbFilterWHere.Append(" AND NOT tblDaten.GUID_Daten IN (SELECT GUID_Daten FROM tblDetails WHERE UPPER(UserItem)=UPPER('" & f.DetailFieldName.Trim().Replace("'", "''") & "'))")
                     End Select
 
-                Case Enums.eDBMS.PostgreSQL '4
+                Case Enums.eDBMS.ePostGreSQL '4
                     Select Case f.DataBaseField
                         Case clsEnums.eShapeInfoImportField.Biotop
                             sbFilterWHere.Append(" AND COALESCE(tblDaten.Biotop,'')=''")
@@ -196,7 +196,7 @@ Partial Public Class clsDataMaintenance
         If Not f.DataBaseFilter.Trim() = "" Then
             Dim str As String = f.DataBaseFilter.Trim()
             Select Case Me.DataBase.DBMS
-                Case Enums.eDBMS.SqlServer, Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL '2, 3, 4
+                Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL '2, 3, 4
                     ' Flag_Filter is qualified with the filter table because these DBMS join that
                     ' table in the count and the select.
                     str = str.Replace("Flag_Filter", Me.DataBase.FilterTable & ".Flag_Filter")
@@ -211,12 +211,12 @@ Partial Public Class clsDataMaintenance
         ' Region and detail values go only to records without GUID_Ort or marked Flag_Basisort=1.
         If f.DataBaseField = clsEnums.eShapeInfoImportField.Region OrElse f.DataBaseField = clsEnums.eShapeInfoImportField.Zusatzfeld Then
             Select Case DataBase.DBMS
-                Case Enums.eDBMS.SqlServer '2
+                Case Enums.eDBMS.eSQLServer '2
                     sbFilterWHere.Append(" AND (tblDaten.GUID_Ort IS NULL OR tblDaten.Flag_Basisort=1)")
 
-                Case Enums.eDBMS.PostgreSQL '4
+                Case Enums.eDBMS.ePostGreSQL '4
                     sbFilterWHere.Append(" AND (tblDaten.GUID_Ort IS NULL OR tblDaten.Flag_Basisort=1)")
-                Case Enums.eDBMS.Oracle '3
+                Case Enums.eDBMS.eOracle '3
                     sbFilterWHere.Append(" AND (NVL(tblDaten.GUID_Ort,' ') = ' ' OR tblDaten.Flag_Basisort=1)")
                 Case Else
                     sbFilterWHere.Append(" AND (tblDaten.GUID_Ort IS NULL OR tblDaten.Flag_Basisort=1)")
@@ -225,7 +225,7 @@ Partial Public Class clsDataMaintenance
         End If
 
         Select Case Me.DataBase.DBMS
-            Case Enums.eDBMS.SqlServer, Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL '2, 3, 4
+            Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL '2, 3, 4
                 ' RowCount only sets the progress maximum. It uses the same joins and filter as
                 ' the select, so the counts match.
                 RowCount = Me._App.NetObjects.Access.DCount(Me.DataBase.OLEDBConnection, "*", "tblDaten LEFT OUTER JOIN tblDatenZusatz ON tblDaten.GUID_Daten=tblDatenZusatz.GUID_Daten " _
@@ -248,7 +248,7 @@ Partial Public Class clsDataMaintenance
             sbSQL.Clear()
             sbSQL.Append("SELECT ")
             Select Case Me.DataBase.DBMS
-                Case Enums.eDBMS.SqlServer, Enums.eDBMS.MSAccess, Enums.eDBMS.MySQL ' 1, 2, 7
+                Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eAccess, Enums.eDBMS.eMySQL ' 1, 2, 7
                     ' Batch size is 25000 rows: TOP here, ROWNUM for Oracle and LIMIT for
                     ' PostgreSQL further down. A DBMS with none of these reads all matching rows
                     ' in the first batch, and the next query returns none.
@@ -258,7 +258,7 @@ Partial Public Class clsDataMaintenance
             sbSQL.Append("tblDetails.GUID_Details AS GUID_Details, tblDaten.ID_Daten AS ID_Daten FROM tblDaten ")
 
             Select Case Me.DataBase.DBMS
-                Case Enums.eDBMS.PostgreSQL, Enums.eDBMS.Oracle '4, 3
+                Case Enums.eDBMS.ePostGreSQL, Enums.eDBMS.eOracle '4, 3
                     sbSQL.Append("LEFT OUTER JOIN tblDetails ON tblDaten.GUID_Daten=tblDetails.GUID_Daten AND UPPER(tblDetails.UserItem)=UPPER('" & If(f.DetailFieldName, "").Replace("'", "''") & "') ")
                 Case Else
                     sbSQL.Append("LEFT OUTER JOIN tblDetails ON tblDaten.GUID_Daten=tblDetails.GUID_Daten AND tblDetails.UserItem='" & If(f.DetailFieldName, "").Replace("'", "''") & "' ")
@@ -267,7 +267,7 @@ Partial Public Class clsDataMaintenance
             sbSQL.Append("LEFT OUTER JOIN tblDatenZusatz ON tblDaten.GUID_Daten=tblDatenZusatz.GUID_Daten ")
 
             Select Case Me.DataBase.DBMS
-                Case Enums.eDBMS.SqlServer, Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL, Enums.eDBMS.SqlServerCE '2, 3, 4, 5
+                Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL, Enums.eDBMS.eSQLServerCompact '2, 3, 4, 5
                     sbSQL.Append("LEFT OUTER JOIN " & Me.DataBase.FilterTable & " ON tblDaten.GUID_Daten=" & Me.DataBase.FilterTable & ".GUID_Daten ")
             End Select
 
@@ -280,14 +280,14 @@ Partial Public Class clsDataMaintenance
                 sbSQL.Append("(" & sbFilterWHere.ToString() & ") AND ID_Daten > " & lngIDPoint & " ")
             End If
             Select Case Me.DataBase.DBMS
-                Case Enums.eDBMS.Oracle '3
+                Case Enums.eDBMS.eOracle '3
                     sbSQL.Append("AND ROWNUM < 25001 ")
             End Select
 
             sbSQL.Append("ORDER BY ID_Daten")
 
             Select Case Me.DataBase.DBMS
-                Case Enums.eDBMS.PostgreSQL '4
+                Case Enums.eDBMS.ePostGreSQL '4
                     sbSQL.Append(" LIMIT 25000")
 
             End Select
@@ -585,7 +585,7 @@ Partial Public Class clsDataMaintenance
                 For Each Value In l
                     dr = dt.NewRow()
                     With dr
-                        If Me.DataBase.DBMS = Enums.eDBMS.Oracle Then
+                        If Me.DataBase.DBMS = Enums.eDBMS.eOracle Then
                             ' The GUID text is shaped differently per DBMS: for Oracle, formatted
                             ' and upper case without quotes; otherwise without braces or quotes.
                             .Item("GUID_Details") = NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(System.Guid.NewGuid().ToString(), DataBase.OLEDBConnection, ",", True).Replace("'", "").Trim()
@@ -603,11 +603,11 @@ Partial Public Class clsDataMaintenance
 
                 'Kommentar: Neue Zusatzfelder speichern
                 Select Case Me.DataBase.DBMS
-                    Case Enums.eDBMS.Oracle
+                    Case Enums.eDBMS.eOracle
                         Me._App.NetObjects.Access.OracleBulkInsert(Me.DataBase.OLEDBConnection, "tblDetails", dt, Me.DataBase.CommandTimeOut, Nothing, 0, True)
-                    Case Enums.eDBMS.PostgreSQL
+                    Case Enums.eDBMS.ePostGreSQL
                         Me._App.NetObjects.Access.PostgreSQLBulkInsert(DirectCast(Me.DataBase.OLEDBConnection, Npgsql.NpgsqlConnection), "tblDetails", dt, True)
-                    Case Enums.eDBMS.SqlServer
+                    Case Enums.eDBMS.eSQLServer
                         Me._App.NetObjects.Access.SQLBulkInsert(DirectCast(Me.DataBase.OLEDBConnection, SqlClient.SqlConnection), "tblDetails", dt, Me.DataBase.CommandTimeOut, DirectCast(Me.DataBase.OLEDBTransaction, SqlClient.SqlTransaction), 0, True)
                 End Select
 

@@ -92,7 +92,7 @@ Partial Public Class clsDataMaintenance
 				.Append("(SELECT COUNT(*) FROM tblGeometrie WHERE GUID_Bearbeiter = tblBeobachter.GUID_Beobachter AND GUID_Ort IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=2 AND ID_Locktype>0)) AS Anzahl_Locked_Bearbeiter ")
 				Select Case DataBase.DBMS
 
-					Case Enums.eDBMS.PostGIS, Enums.eDBMS.SQLite
+					Case Enums.eDBMS.ePostGreSQL, Enums.eDBMS.eSQLite
 						' On PostGIS and SQLite, names differing only in letter case are matched
 						' here as well. Single quotes are doubled for the SQL literal.
 						.Append("FROM tblBeobachter WHERE UPPER(tblBeobachter.Beobachter)=UPPER('" & Replace(lstrBeobachterName, "'", "''") & "') AND tblBeobachter.Flag_Deleted=0 ")

@@ -9,11 +9,6 @@ Imports it = NORNERIO.MultiBaseCS.Tables.clsDBImportTables
 
 Partial Public Class clsDataMaintenance
 
-    ''' <summary>
-    ''' Registry section for the remembered import file. If it is renamed, the stored path is no
-    ''' longer found.
-    ''' </summary>
-    Private Const cRegistryName As String = "BaseClasses.clsDataMaintenance"
 
 #Region " Constructor & Dispose "
 
@@ -237,7 +232,7 @@ Partial Public Class clsDataMaintenance
                 ' Access and SQLite compare names case-insensitively through UPPER. The SQL
                 ' Server branch uses plain equality, so case handling depends on the column
                 ' collation. Single quotes are doubled in both branches.
-                Case Enums.eDBMS.Access, Enums.eDBMS.SQLite
+                Case Enums.eDBMS.eAccess, Enums.eDBMS.eSQLite
                     dsResult = _App.NetObjects.Access.GetDataSet(DataBase.OLEDBConnection,
                                                                  "SELECT GUID_Daten AS GUID_Daten " &
                                                                  "FROM tblDetails " &
@@ -246,7 +241,7 @@ Partial Public Class clsDataMaintenance
                                                                  "FROM tblLockStatus " &
                                                                  "WHERE ID_Entity=1 AND ID_Locktype>0)",
                                                                  DataBase.CommandTimeOut, , DataBase.OLEDBTransaction)
-                Case Else 'Enums.eDBMS.SQLServer
+                Case Else 'Enums.eDBMS.eSQLServer
                     dsResult = _App.NetObjects.Access.GetDataSet(DataBase.OLEDBConnection,
                                                                  "SELECT GUID_Daten AS GUID_Daten " &
                                                                  "FROM tblDetails " &
@@ -286,11 +281,11 @@ Partial Public Class clsDataMaintenance
                            "GUID_Daten IN (" & sbGUIDs.ToString & ")"
                 Else
                     Select Case DataBase.DBMS
-                        Case Enums.eDBMS.Access, Enums.eDBMS.SQLite
+                        Case Enums.eDBMS.eAccess, Enums.eDBMS.eSQLite
                             cSQL = "DELETE FROM tblDetails " &
                                    "WHERE UPPER(UserItem)=UPPER('" & Replace(cValueString, "'", "''") & "') AND " &
                                    "GUID_Daten IN (" & sbGUIDs.ToString & ")"
-                        Case Else 'Enums.eDBMS.SQLServer
+                        Case Else 'Enums.eDBMS.eSQLServer
                             cSQL = "DELETE FROM tblDetails " &
                                    "WHERE UserItem='" & Replace(cValueString, "'", "''") & "' AND " &
                                    "GUID_Daten IN (" & sbGUIDs.ToString & ")"

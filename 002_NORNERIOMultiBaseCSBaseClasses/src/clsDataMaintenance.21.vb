@@ -12,38 +12,18 @@ Partial Public Class clsDataMaintenance
 
 #Region "Properties"
 
-    '''<summary>Wenn True, wird die Bearbeitung augenblicklich abgebrochen</summary>
-    Public Property CancelRequested As Boolean
 
-    '''<summary>Datenbankverbindung</summary>
-    Public Property DataBase As clsApplication_Database
 
-    '''<summary>Maximale Anzahl an zu bearbeitenden Datensätzen bei der Bearbeitung. Wird als Override MaxItems gesetzt. K.A. wird keine Begrenzung vorgegeben</summary>
-    Public Property MaxItems_BirdBase_Korrekturinformationen As Integer
 
-    '''<summary>Maximale Anzahl an zu bearbeitenden Datensätzen bei der Bearbeitung. Wird als Override MaxItems gesetzt. K.A. wird keine Begrenzung vorgegeben</summary>
-    Public Property MaxItems_BatBase_Korrekturinformationen As Integer
 
-    '''<summary>Wenn True, wird diese Prozedur nicht ausgeführt</summary>
-    Public Property Exclude_BatBase_Korrekturinformationen As Boolean
 
-    '''<summary>Wenn True, wird diese Prozedur nicht ausgeführt</summary>
-    Public Property Exclude_BirdBase_Korrekturinformationen As Boolean
 
-    '''<summary>Where-Bedingung</summary>
-    Public Property WhereClause_BatBase As String
-    '''<summary>Where-Bedingung</summary>
-    Public Property WhereClause_BirdBase As String
 
 #End Region
 
 #Region "Progress"
 
-    '''<summary>Maßgibliche Klasse für das Forschritfenster (zentral)</summary>
-    Private Property Progress As frmProgress
 
-    '''<summary>Wenn True, wird ein Progressdialog angezeigt</summary>
-    Public Property IsShowProgress As Boolean
 
 #End Region
 
@@ -76,7 +56,7 @@ Partial Public Class clsDataMaintenance
         ' doing any work, so the Oracle, MySQL, Access and SQL Server CE branches further down are
         ' never reached from here.
         Select Case Me.DataBase.DBMS
-            Case eDBMS.SQLServer, eDBMS.PostgreSQL
+            Case eDBMS.eSQLServer, eDBMS.ePostGreSQL
                 ' ok
             Case Else
                 Return True
@@ -140,7 +120,7 @@ Partial Public Class clsDataMaintenance
             sSQL.Append("SELECT ")
             ' PostgreSQL gets neither TOP nor LIMIT, so for it one batch holds every matching row.
             Select Case Me.DataBase.DBMS
-                Case eDBMS.SQLServer, eDBMS.Access, eDBMS.SQLServerCE
+                Case eDBMS.eSQLServer, eDBMS.eAccess, eDBMS.eSQLServerCompact
                     sSQL.Append("TOP (1000) ")
             End Select
 
@@ -157,9 +137,9 @@ Partial Public Class clsDataMaintenance
             sSQL.Append("tblDaten.ID_AddIn=" & 13 & " AND (ID_Locktype=0 OR ID_Locktype IS NULL)")
 
             Select Case Me.DataBase.DBMS
-                Case eDBMS.Oracle
+                Case eDBMS.eOracle
                     sSQL.Append(" AND ROWNUM < 1001")
-                Case eDBMS.MySQL
+                Case eDBMS.eMySQL
                     sSQL.Append(" LIMIT 1000")
             End Select
 
@@ -247,7 +227,7 @@ Partial Public Class clsDataMaintenance
                         sSQL.Append("(" & clsGlobalFunctions.FormatGUID(System.Guid.NewGuid.ToString, Me.DataBase.OLEDBConnection, ",", True) & "," &
                         clsGlobalFunctions.FormatGUID(oTempKorr.GUID_Daten, Me.DataBase.OLEDBConnection, ",", True) & "," &
                         CInt(oTempKorr.ID_KorrekturTyp) & "," &
-                        clsGlobalFunctions.FormatValue(oTempKorr.Bemerkung, True, True, "", eDBMS.None, False, False, False) & ")")
+                        clsGlobalFunctions.FormatValue(oTempKorr.Bemerkung, True, True, "", eDBMS.eUnbekannt, False, False, False) & ")")
                     Next
 
                     If sSQL.Length > 0 Then
@@ -318,7 +298,7 @@ Partial Public Class clsDataMaintenance
         If Me.CancelRequested = True Then Return True
 
         Select Case Me.DataBase.DBMS
-            Case eDBMS.SQLServer, eDBMS.PostgreSQL
+            Case eDBMS.eSQLServer, eDBMS.ePostGreSQL
                 ' ok
             Case Else
                 Return True
@@ -373,7 +353,7 @@ Partial Public Class clsDataMaintenance
             sSQL.Clear()
             sSQL.Append("SELECT ")
             Select Case Me.DataBase.DBMS
-                Case eDBMS.SQLServer, eDBMS.Access, eDBMS.SQLServerCE
+                Case eDBMS.eSQLServer, eDBMS.eAccess, eDBMS.eSQLServerCompact
                     sSQL.Append("TOP (1000) ")
             End Select
 
@@ -390,9 +370,9 @@ Partial Public Class clsDataMaintenance
             sSQL.Append("tblDaten.ID_AddIn=" & 14 & " AND (ID_Locktype=0 OR ID_Locktype IS NULL)")
 
             Select Case Me.DataBase.DBMS
-                Case eDBMS.Oracle
+                Case eDBMS.eOracle
                     sSQL.Append(" AND ROWNUM < 1001")
-                Case eDBMS.MySQL
+                Case eDBMS.eMySQL
                     sSQL.Append(" LIMIT 1000")
             End Select
 
@@ -518,7 +498,7 @@ Partial Public Class clsDataMaintenance
             sSQLInsert.Append("(" & clsGlobalFunctions.FormatGUID(System.Guid.NewGuid.ToString, DataBase.OLEDBConnection, ",", True) & "," &
                 clsGlobalFunctions.FormatGUID(oTempKorr.GUID_Daten, DataBase.OLEDBConnection, ",", True) & "," &
                 CInt(oTempKorr.ID_KorrekturTyp) & "," &
-                clsGlobalFunctions.FormatValue(oTempKorr.Bemerkung, True, True, "", eDBMS.None, False, False, False) & ")")
+                clsGlobalFunctions.FormatValue(oTempKorr.Bemerkung, True, True, "", eDBMS.eUnbekannt, False, False, False) & ")")
         Next
 
         If sSQLInsert.Length > 0 Then

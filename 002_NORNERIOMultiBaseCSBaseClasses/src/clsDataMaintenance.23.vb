@@ -54,8 +54,8 @@ Partial Public Class clsDataMaintenance
       ' the phases use. Locked rows are skipped (ID_Entity 1 is tblDaten, 2 is tblGeometrie).
       ' The cleared rows still have LAEACellCode NULL, so the phase queries below pick them up
       ' again.
-      _App.NetObjects.Access.UpdateFieldValue(DataBase.OLEDBConnection, "tblDaten", "LAEARaster", "NULL" & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection, False), "LAEACellCode IS NULL AND NOT LAEARaster IS NULL AND xWGS84 BETWEEN -10 AND 31 AND yWGS84 BETWEEN 35 AND 71 AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)", 5000, DataBase.CommandTimeOut, DataBase.OLEDBTransaction, Nothing, True)
-      _App.NetObjects.Access.UpdateFieldValue(DataBase.OLEDBConnection, "tblGeometrie", "LAEARaster", "NULL" & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection, False), "LAEACellCode IS NULL AND NOT LAEARaster IS NULL AND xWGS84 BETWEEN -10 AND 31 AND yWGS84 BETWEEN 35 AND 71 AND NOT GUID_Ort IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=2 AND ID_Locktype>0)", 5000, DataBase.CommandTimeOut, DataBase.OLEDBTransaction, Nothing, True)
+      _App.NetObjects.Access.UpdateFieldValue(DataBase.OLEDBConnection, "tblDaten", "LAEARaster", "NULL" & ",Date_Changed=" & Standard.Components.clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection, False), "LAEACellCode IS NULL AND NOT LAEARaster IS NULL AND xWGS84 BETWEEN -10 AND 31 AND yWGS84 BETWEEN 35 AND 71 AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)", 5000, DataBase.CommandTimeOut, DataBase.OLEDBTransaction, Nothing, True)
+      _App.NetObjects.Access.UpdateFieldValue(DataBase.OLEDBConnection, "tblGeometrie", "LAEARaster", "NULL" & ",Date_Changed=" & Standard.Components.clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection, False), "LAEACellCode IS NULL AND NOT LAEARaster IS NULL AND xWGS84 BETWEEN -10 AND 31 AND yWGS84 BETWEEN 35 AND 71 AND NOT GUID_Ort IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=2 AND ID_Locktype>0)", 5000, DataBase.CommandTimeOut, DataBase.OLEDBTransaction, Nothing, True)
 
 
       ' Phase 1 handles places and areas in tblGeometrie, phase 2 handles observations in
@@ -68,12 +68,12 @@ Partial Public Class clsDataMaintenance
           Case 1
             p = _App.NetObjects.Access.DCount(DataBase.OLEDBConnection, "*", "tblGeometrie", "NOT GUID_Ort IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=2 AND ID_Locktype>0) AND (LAEACellCode IS NULL OR LAEA1CellCode IS NULL) AND xWGS84 BETWEEN -10 AND 31 AND yWGS84 BETWEEN 35 AND 71", DataBase.CommandTimeOut, DataBase.OLEDBTransaction, True)
             SetProgressData("Phase 1/2: Orte und Gebiete werden berechnet... Bitte warten...", 0, p, 0)
-            If p > 0 Then RaiseEvent LogAction("DoWork_UpdateLAEARaster: Orte und Gebiete werden berechnet: Elemente für die Berechnung: " & clsGlobalFunctions.FormatTausendertrennzeichen(p))
+            If p > 0 Then RaiseEvent LogAction("DoWork_UpdateLAEARaster: Orte und Gebiete werden berechnet: Elemente für die Berechnung: " & Standard.Components.clsGlobalFunctions.FormatTausendertrennzeichen(p))
             System.Windows.Forms.Application.DoEvents()
           Case 2
             p = _App.NetObjects.Access.DCount(DataBase.OLEDBConnection, "*", "tblDaten", "NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0) AND (LAEACellCode IS NULL OR LAEA1CellCode IS NULL) AND xWGS84 BETWEEN -10 AND 31 AND yWGS84 BETWEEN 35 AND 71 AND (GUID_Ort IS NULL OR Flag_Basisort=1)", DataBase.CommandTimeOut, DataBase.OLEDBTransaction, True)
             SetProgressData("Phase 2/2: Beobachtungen werden berechnet... Bitte warten...", 0, p, 0)
-            If p > 0 Then RaiseEvent LogAction("DoWork_UpdateLAEARaster: Beobachtungen werden berechnet: Elemente für die Berechnung: " & clsGlobalFunctions.FormatTausendertrennzeichen(p))
+            If p > 0 Then RaiseEvent LogAction("DoWork_UpdateLAEARaster: Beobachtungen werden berechnet: Elemente für die Berechnung: " & Standard.Components.clsGlobalFunctions.FormatTausendertrennzeichen(p))
             System.Windows.Forms.Application.DoEvents()
         End Select
 
@@ -84,20 +84,20 @@ Partial Public Class clsDataMaintenance
 
           If phase = 1 Then
             Select Case DataBase.DBMS
-              Case eDBMS.Oracle
+              Case eDBMS.eOracle
                 ' ROWNUM < 501 yields 500 rows. ORDER BY sits in the subquery so ROWNUM is
                 ' applied after sorting and the page holds the lowest IDs.
                 dsData = DataBase.GetDataset("SELECT * FROM (SELECT xWGS84 AS xWGS84, yWGS84 AS yWGS84, ID_Ort AS ID_Ort, ID_Toleranz AS ID_Toleranz FROM tblGeometrie WHERE ID_Ort > " & LastID_Ort & " AND NOT GUID_Ort IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=2 AND ID_Locktype>0) AND (LAEACellCode IS NULL OR LAEA1CellCode IS NULL) AND xWGS84 BETWEEN -10 AND 31 AND yWGS84 BETWEEN 35 AND 71 ORDER BY ID_Ort) WHERE ROWNUM < 501")
-              Case eDBMS.PostgreSQL
+              Case eDBMS.ePostGreSQL
                 dsData = DataBase.GetDataset("SELECT xWGS84 AS xWGS84, yWGS84 AS yWGS84, ID_Ort AS ID_Ort, ID_Toleranz AS ID_Toleranz FROM tblGeometrie WHERE ID_Ort > " & LastID_Ort & " AND NOT GUID_Ort IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=2 AND ID_Locktype>0) AND (LAEACellCode IS NULL OR LAEA1CellCode IS NULL) AND xWGS84 BETWEEN -10 AND 31 AND yWGS84 BETWEEN 35 AND 71 ORDER BY ID_Ort LIMIT 500")
               Case Else
                 dsData = DataBase.GetDataset("SELECT TOP (500) xWGS84 AS xWGS84, yWGS84 AS yWGS84, ID_Ort AS ID_Ort, ID_Toleranz AS ID_Toleranz FROM tblGeometrie WHERE ID_Ort > " & LastID_Ort & " AND NOT GUID_Ort IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=2 AND ID_Locktype>0) AND (LAEACellCode IS NULL OR LAEA1CellCode IS NULL) AND xWGS84 BETWEEN -10 AND 31 AND yWGS84 BETWEEN 35 AND 71 ORDER BY ID_Ort")
             End Select
           ElseIf phase = 2 Then
             Select Case DataBase.DBMS
-              Case eDBMS.Oracle
+              Case eDBMS.eOracle
                 dsData = DataBase.GetDataset("SELECT * FROM (SELECT xWGS84 AS xWGS84, yWGS84 AS yWGS84, ID_Daten AS ID_Daten, ID_Toleranz AS ID_Toleranz FROM tblDaten WHERE ID_Daten > " & LastID_Daten & " AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0) AND (LAEACellCode IS NULL OR LAEA1CellCode IS NULL) AND xWGS84 BETWEEN -10 AND 31 AND yWGS84 BETWEEN 35 AND 71 AND (GUID_Ort IS NULL OR Flag_Basisort=1) ORDER BY ID_Daten) WHERE ROWNUM < 10001")
-              Case eDBMS.PostgreSQL
+              Case eDBMS.ePostGreSQL
                 dsData = DataBase.GetDataset("SELECT xWGS84 AS xWGS84, yWGS84 AS yWGS84, ID_Daten AS ID_Daten, ID_Toleranz AS ID_Toleranz FROM tblDaten WHERE ID_Daten > " & LastID_Daten & " AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0) AND (LAEACellCode IS NULL OR LAEA1CellCode IS NULL) AND xWGS84 BETWEEN -10 AND 31 AND yWGS84 BETWEEN 35 AND 71 AND (GUID_Ort IS NULL OR Flag_Basisort=1) ORDER BY ID_Daten LIMIT 10000")
               Case Else
                 dsData = DataBase.GetDataset("SELECT TOP (10000) xWGS84 AS xWGS84, yWGS84 AS yWGS84, ID_Daten AS ID_Daten, ID_Toleranz AS ID_Toleranz FROM tblDaten WHERE ID_Daten > " & LastID_Daten & " AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0) AND (LAEACellCode IS NULL OR LAEA1CellCode IS NULL) AND xWGS84 BETWEEN -10 AND 31 AND yWGS84 BETWEEN 35 AND 71 AND (GUID_Ort IS NULL OR Flag_Basisort=1) ORDER BY ID_Daten")
@@ -230,14 +230,14 @@ Partial Public Class clsDataMaintenance
                 ' latitude. Both sign branches produce the same interval; only the order of the
                 ' bounds differs.
                 If xWGS84 >= 0 Then
-                  sql.Append("AND xWGS84 >= " & clsGlobalFunctions.FormatValue(xWGS84 - 0.0000001) & " AND xWGS84 <= " & clsGlobalFunctions.FormatValue(xWGS84 + 0.0000001) & " ")
+                  sql.Append("AND xWGS84 >= " & Standard.Components.clsGlobalFunctions.FormatValue(xWGS84 - 0.0000001) & " AND xWGS84 <= " & Standard.Components.clsGlobalFunctions.FormatValue(xWGS84 + 0.0000001) & " ")
                 Else
-                  sql.Append("AND xWGS84 <= " & clsGlobalFunctions.FormatValue(xWGS84 + 0.0000001) & " AND xWGS84 >= " & clsGlobalFunctions.FormatValue(xWGS84 - 0.0000001) & " ")
+                  sql.Append("AND xWGS84 <= " & Standard.Components.clsGlobalFunctions.FormatValue(xWGS84 + 0.0000001) & " AND xWGS84 >= " & Standard.Components.clsGlobalFunctions.FormatValue(xWGS84 - 0.0000001) & " ")
                 End If
                 If yWGS84 >= 0 Then
-                  sql.Append("AND yWGS84 >= " & clsGlobalFunctions.FormatValue(yWGS84 - 0.0000001) & " AND yWGS84 <= " & clsGlobalFunctions.FormatValue(yWGS84 + 0.0000001) & " ")
+                  sql.Append("AND yWGS84 >= " & Standard.Components.clsGlobalFunctions.FormatValue(yWGS84 - 0.0000001) & " AND yWGS84 <= " & Standard.Components.clsGlobalFunctions.FormatValue(yWGS84 + 0.0000001) & " ")
                 Else
-                  sql.Append("AND yWGS84 <= " & clsGlobalFunctions.FormatValue(yWGS84 + 0.0000001) & " AND yWGS84 >= " & clsGlobalFunctions.FormatValue(yWGS84 - 0.0000001) & " ")
+                  sql.Append("AND yWGS84 <= " & Standard.Components.clsGlobalFunctions.FormatValue(yWGS84 + 0.0000001) & " AND yWGS84 >= " & Standard.Components.clsGlobalFunctions.FormatValue(yWGS84 - 0.0000001) & " ")
                 End If
                 ' Rows whose codes already match are left out, so their Date_Changed is not
                 ' touched.
@@ -253,21 +253,21 @@ Partial Public Class clsDataMaintenance
                 Next
 
                 sql.Clear()
-                sql.Append("UPDATE tblGeometrie SET LAEACellCode=" & clsGlobalFunctions.FormatValue(LAEACellCode, False) & ", LAEARaster=" & clsGlobalFunctions.FormatValue(LAEARaster, True) & ", LAEA1CellCode=" & clsGlobalFunctions.FormatValue(LAEA10CellCode, False) & ", Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection, True) & " ")
+                sql.Append("UPDATE tblGeometrie SET LAEACellCode=" & Standard.Components.clsGlobalFunctions.FormatValue(LAEACellCode, False) & ", LAEARaster=" & Standard.Components.clsGlobalFunctions.FormatValue(LAEARaster, True) & ", LAEA1CellCode=" & Standard.Components.clsGlobalFunctions.FormatValue(LAEA10CellCode, False) & ", Date_Changed=" & Standard.Components.clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection, True) & " ")
                 If ID_Toleranz = 1 Then
                   sql.Append("WHERE (ID_Toleranz IN (1,0) OR ID_Toleranz IS NULL) ")
                 Else
                   sql.Append("WHERE ID_Toleranz=" & ID_Toleranz & " ")
                 End If
                 If xWGS84 >= 0 Then
-                  sql.Append("AND xWGS84 >= " & clsGlobalFunctions.FormatValue(xWGS84 - 0.0000001) & " AND xWGS84 <= " & clsGlobalFunctions.FormatValue(xWGS84 + 0.0000001) & " ")
+                  sql.Append("AND xWGS84 >= " & Standard.Components.clsGlobalFunctions.FormatValue(xWGS84 - 0.0000001) & " AND xWGS84 <= " & Standard.Components.clsGlobalFunctions.FormatValue(xWGS84 + 0.0000001) & " ")
                 Else
-                  sql.Append("AND xWGS84 <= " & clsGlobalFunctions.FormatValue(xWGS84 + 0.0000001) & " AND xWGS84 >= " & clsGlobalFunctions.FormatValue(xWGS84 - 0.0000001) & " ")
+                  sql.Append("AND xWGS84 <= " & Standard.Components.clsGlobalFunctions.FormatValue(xWGS84 + 0.0000001) & " AND xWGS84 >= " & Standard.Components.clsGlobalFunctions.FormatValue(xWGS84 - 0.0000001) & " ")
                 End If
                 If yWGS84 >= 0 Then
-                  sql.Append("AND yWGS84 >= " & clsGlobalFunctions.FormatValue(yWGS84 - 0.0000001) & " AND yWGS84 <= " & clsGlobalFunctions.FormatValue(yWGS84 + 0.0000001) & " ")
+                  sql.Append("AND yWGS84 >= " & Standard.Components.clsGlobalFunctions.FormatValue(yWGS84 - 0.0000001) & " AND yWGS84 <= " & Standard.Components.clsGlobalFunctions.FormatValue(yWGS84 + 0.0000001) & " ")
                 Else
-                  sql.Append("AND yWGS84 <= " & clsGlobalFunctions.FormatValue(yWGS84 + 0.0000001) & " AND yWGS84 >= " & clsGlobalFunctions.FormatValue(yWGS84 - 0.0000001) & " ")
+                  sql.Append("AND yWGS84 <= " & Standard.Components.clsGlobalFunctions.FormatValue(yWGS84 + 0.0000001) & " AND yWGS84 >= " & Standard.Components.clsGlobalFunctions.FormatValue(yWGS84 - 0.0000001) & " ")
                 End If
                 ' Unlike the GUID query, this has no tblDaten filter. It updates every matching
                 ' unlocked place, but only the collected GUIDs are passed on to UpdateOrtsdaten.
@@ -284,21 +284,21 @@ Partial Public Class clsDataMaintenance
                 ' Same coordinate and tolerance matching as phase 1. It is limited to
                 ' observations without a place or with Flag_Basisort=1, as in the phase 2
                 ' selection.
-                sql.Append("UPDATE tblDaten SET LAEACellCode=" & clsGlobalFunctions.FormatValue(LAEACellCode, False) & ", LAEARaster=" & clsGlobalFunctions.FormatValue(LAEARaster, True) & ", LAEA1CellCode=" & clsGlobalFunctions.FormatValue(LAEA10CellCode, False) & ", Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection, True) & " ")
+                sql.Append("UPDATE tblDaten SET LAEACellCode=" & Standard.Components.clsGlobalFunctions.FormatValue(LAEACellCode, False) & ", LAEARaster=" & Standard.Components.clsGlobalFunctions.FormatValue(LAEARaster, True) & ", LAEA1CellCode=" & Standard.Components.clsGlobalFunctions.FormatValue(LAEA10CellCode, False) & ", Date_Changed=" & Standard.Components.clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection, True) & " ")
                 If ID_Toleranz = 1 Then
                   sql.Append("WHERE (ID_Toleranz IN (1,0) OR ID_Toleranz IS NULL) ")
                 Else
                   sql.Append("WHERE ID_Toleranz=" & ID_Toleranz & " ")
                 End If
                 If xWGS84 >= 0 Then
-                  sql.Append("AND xWGS84 >= " & clsGlobalFunctions.FormatValue(xWGS84 - 0.0000001) & " AND xWGS84 <= " & clsGlobalFunctions.FormatValue(xWGS84 + 0.0000001) & " ")
+                  sql.Append("AND xWGS84 >= " & Standard.Components.clsGlobalFunctions.FormatValue(xWGS84 - 0.0000001) & " AND xWGS84 <= " & Standard.Components.clsGlobalFunctions.FormatValue(xWGS84 + 0.0000001) & " ")
                 Else
-                  sql.Append("AND xWGS84 <= " & clsGlobalFunctions.FormatValue(xWGS84 + 0.0000001) & " AND xWGS84 >= " & clsGlobalFunctions.FormatValue(xWGS84 - 0.0000001) & " ")
+                  sql.Append("AND xWGS84 <= " & Standard.Components.clsGlobalFunctions.FormatValue(xWGS84 + 0.0000001) & " AND xWGS84 >= " & Standard.Components.clsGlobalFunctions.FormatValue(xWGS84 - 0.0000001) & " ")
                 End If
                 If yWGS84 >= 0 Then
-                  sql.Append("AND yWGS84 >= " & clsGlobalFunctions.FormatValue(yWGS84 - 0.0000001) & " AND yWGS84 <= " & clsGlobalFunctions.FormatValue(yWGS84 + 0.0000001) & " ")
+                  sql.Append("AND yWGS84 >= " & Standard.Components.clsGlobalFunctions.FormatValue(yWGS84 - 0.0000001) & " AND yWGS84 <= " & Standard.Components.clsGlobalFunctions.FormatValue(yWGS84 + 0.0000001) & " ")
                 Else
-                  sql.Append("AND yWGS84 <= " & clsGlobalFunctions.FormatValue(yWGS84 + 0.0000001) & " AND yWGS84 >= " & clsGlobalFunctions.FormatValue(yWGS84 - 0.0000001) & " ")
+                  sql.Append("AND yWGS84 <= " & Standard.Components.clsGlobalFunctions.FormatValue(yWGS84 + 0.0000001) & " AND yWGS84 >= " & Standard.Components.clsGlobalFunctions.FormatValue(yWGS84 - 0.0000001) & " ")
                 End If
 
                 sql.Append("AND (LAEACellCode <> " & LAEACellCode & " OR LAEACellCode IS NULL OR LAEA1CellCode <> " & LAEA10CellCode & " OR LAEA1CellCode IS NULL) ")
@@ -318,10 +318,10 @@ Partial Public Class clsDataMaintenance
           Select Case phase
             Case 1
               p = _App.NetObjects.Access.DCount(DataBase.OLEDBConnection, "*", "tblGeometrie", "NOT GUID_Ort IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=2 AND ID_Locktype>0) AND (LAEACellCode IS NULL OR LAEA1CellCode IS NULL) AND xWGS84 BETWEEN -10 AND 31 AND yWGS84 BETWEEN 35 AND 71", DataBase.CommandTimeOut, DataBase.OLEDBTransaction, True)
-              If p > 0 Then RaiseEvent LogAction("DoWork_UpdateLAEARaster: Orte und Gebiete werden berechnet: Elemente für die Berechnung: " & clsGlobalFunctions.FormatTausendertrennzeichen(p))
+              If p > 0 Then RaiseEvent LogAction("DoWork_UpdateLAEARaster: Orte und Gebiete werden berechnet: Elemente für die Berechnung: " & Standard.Components.clsGlobalFunctions.FormatTausendertrennzeichen(p))
             Case 2
               p = _App.NetObjects.Access.DCount(DataBase.OLEDBConnection, "*", "tblDaten", "NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0) AND (LAEACellCode IS NULL OR LAEA1CellCode IS NULL) AND xWGS84 BETWEEN -10 AND 31 AND yWGS84 BETWEEN 35 AND 71 AND (GUID_Ort IS NULL OR Flag_Basisort=1)", DataBase.CommandTimeOut, DataBase.OLEDBTransaction, True)
-              If p > 0 Then RaiseEvent LogAction("DoWork_UpdateLAEARaster: Beobachtungen werden berechnet: Elemente für die Berechnung: " & clsGlobalFunctions.FormatTausendertrennzeichen(p))
+              If p > 0 Then RaiseEvent LogAction("DoWork_UpdateLAEARaster: Beobachtungen werden berechnet: Elemente für die Berechnung: " & Standard.Components.clsGlobalFunctions.FormatTausendertrennzeichen(p))
           End Select
         Loop
 

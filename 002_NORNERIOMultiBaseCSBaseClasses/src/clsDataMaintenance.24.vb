@@ -143,15 +143,15 @@ Partial Public Class clsDataMaintenance
                         End If
 
                         ' ToleranzID NZ
-                        lngID_Toleranz = clsGlobalFunctions.NZ(rsRow("ID_Toleranz"), 0)
+                        lngID_Toleranz = Standard.Components.clsGlobalFunctions.NZ(rsRow("ID_Toleranz"), 0)
 
                         ' A missing tolerance or 0 counts as 1, matching the WHERE clauses that
                         ' group 1, 0 and NULL together.
                         If lngID_Toleranz = 0 Then lngID_Toleranz = 1
 
                         ' XY-Koordinaten
-                        dblX = clsGlobalFunctions.DBValueToDouble(rsRow("xWGS84"))
-                        dblY = clsGlobalFunctions.DBValueToDouble(rsRow("yWGS84"))
+                        dblX = Standard.Components.clsGlobalFunctions.DBValueToDouble(rsRow("xWGS84"))
+                        dblY = Standard.Components.clsGlobalFunctions.DBValueToDouble(rsRow("yWGS84"))
 
                         ' A 0 in either coordinate is taken as no position, and the row is
                         ' skipped.
@@ -245,14 +245,14 @@ Partial Public Class clsDataMaintenance
                                     ' 8.1234561. Both sign branches build the same range, only
                                     ' with the bounds in a different order.
                                     If dblX >= 0 Then
-                                        sbWork.Append("AND xWGS84 >= " & clsGlobalFunctions.FormatValue(dblX - 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access, False, False, False) & " AND xWGS84 <= " & clsGlobalFunctions.FormatValue(dblX + 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access, False, False, False) & " ")
+                                        sbWork.Append("AND xWGS84 >= " & Standard.Components.clsGlobalFunctions.FormatValue(dblX - 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, False, False, False) & " AND xWGS84 <= " & Standard.Components.clsGlobalFunctions.FormatValue(dblX + 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, False, False, False) & " ")
                                     Else
-                                        sbWork.Append("AND xWGS84 <= " & clsGlobalFunctions.FormatValue(dblX + 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access, False, False, False) & " AND xWGS84 >= " & clsGlobalFunctions.FormatValue(dblX - 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access, False, False, False) & " ")
+                                        sbWork.Append("AND xWGS84 <= " & Standard.Components.clsGlobalFunctions.FormatValue(dblX + 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, False, False, False) & " AND xWGS84 >= " & Standard.Components.clsGlobalFunctions.FormatValue(dblX - 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, False, False, False) & " ")
                                     End If
                                     If dblY >= 0 Then
-                                        sbWork.Append("AND yWGS84 >= " & clsGlobalFunctions.FormatValue(dblY - 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access, False, False, False) & " AND yWGS84 <= " & clsGlobalFunctions.FormatValue(dblY + 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access, False, False, False) & " ")
+                                        sbWork.Append("AND yWGS84 >= " & Standard.Components.clsGlobalFunctions.FormatValue(dblY - 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, False, False, False) & " AND yWGS84 <= " & Standard.Components.clsGlobalFunctions.FormatValue(dblY + 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, False, False, False) & " ")
                                     Else
-                                        sbWork.Append("AND yWGS84 <= " & clsGlobalFunctions.FormatValue(dblY + 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access, False, False, False) & " AND yWGS84 >= " & clsGlobalFunctions.FormatValue(dblY - 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access, False, False, False) & " ")
+                                        sbWork.Append("AND yWGS84 <= " & Standard.Components.clsGlobalFunctions.FormatValue(dblY + 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, False, False, False) & " AND yWGS84 >= " & Standard.Components.clsGlobalFunctions.FormatValue(dblY - 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, False, False, False) & " ")
                                     End If
                                     ' Only rows whose MTB, MTBQ or Raster differ are matched. That
                                     ' includes rows that are NULL where a value is expected, and
@@ -279,15 +279,15 @@ Partial Public Class clsDataMaintenance
                                     ' GUID_Ort zu aktualisierenden Orten hinzufügen
                                     For Each rsGuidRow As System.Data.DataRow In rsData.Tables(0).Rows
                                         strXY.Add(
-                                            clsGlobalFunctions.FormatGUID_Std(clsGlobalFunctions.NZ(rsGuidRow("GUID_Ort"), "").ToString)
+                                            Standard.Components.clsGlobalFunctions.FormatGUID_Std(Standard.Components.clsGlobalFunctions.NZ(rsGuidRow("GUID_Ort"), "").ToString)
                                         )
                                     Next
                                     sbWork.Clear()
                                     sbWork.Append("UPDATE tblGeometrie SET " &
-                                            "MTB=" & clsGlobalFunctions.FormatValue(lngMTB, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access, False, False, False) & ", " &
-                                            "MTBQ=" & clsGlobalFunctions.FormatValue(lngMTBQ, False, True, "0", NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access, False, False, False) & ", " &
-                                            "Raster=" & clsGlobalFunctions.FormatValue(strRaster, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access, False, False, False) & ", " &
-                                            "Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection, True) & " "
+                                            "MTB=" & Standard.Components.clsGlobalFunctions.FormatValue(lngMTB, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, False, False, False) & ", " &
+                                            "MTBQ=" & Standard.Components.clsGlobalFunctions.FormatValue(lngMTBQ, False, True, "0", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, False, False, False) & ", " &
+                                            "Raster=" & Standard.Components.clsGlobalFunctions.FormatValue(strRaster, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, False, False, False) & ", " &
+                                            "Date_Changed=" & Standard.Components.clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection, True) & " "
                                             )
                                     If lngID_Toleranz = 1 Then
                                         sbWork.Append("WHERE (ID_Toleranz IN (1,0) OR ID_Toleranz IS NULL) ")
@@ -295,14 +295,14 @@ Partial Public Class clsDataMaintenance
                                         sbWork.Append("WHERE ID_Toleranz=" & lngID_Toleranz & " ")
                                     End If
                                     If dblX >= 0 Then
-                                        sbWork.Append("AND xWGS84 >= " & clsGlobalFunctions.FormatValue(dblX - 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access, False, False, False) & " AND xWGS84 <= " & clsGlobalFunctions.FormatValue(dblX + 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access, False, False, False) & " ")
+                                        sbWork.Append("AND xWGS84 >= " & Standard.Components.clsGlobalFunctions.FormatValue(dblX - 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, False, False, False) & " AND xWGS84 <= " & Standard.Components.clsGlobalFunctions.FormatValue(dblX + 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, False, False, False) & " ")
                                     Else
-                                        sbWork.Append("AND xWGS84 <= " & clsGlobalFunctions.FormatValue(dblX + 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access, False, False, False) & " AND xWGS84 >= " & clsGlobalFunctions.FormatValue(dblX - 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access, False, False, False) & " ")
+                                        sbWork.Append("AND xWGS84 <= " & Standard.Components.clsGlobalFunctions.FormatValue(dblX + 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, False, False, False) & " AND xWGS84 >= " & Standard.Components.clsGlobalFunctions.FormatValue(dblX - 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, False, False, False) & " ")
                                     End If
                                     If dblY >= 0 Then
-                                        sbWork.Append("AND yWGS84 >= " & clsGlobalFunctions.FormatValue(dblY - 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access, False, False, False) & " AND yWGS84 <= " & clsGlobalFunctions.FormatValue(dblY + 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access, False, False, False) & " ")
+                                        sbWork.Append("AND yWGS84 >= " & Standard.Components.clsGlobalFunctions.FormatValue(dblY - 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, False, False, False) & " AND yWGS84 <= " & Standard.Components.clsGlobalFunctions.FormatValue(dblY + 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, False, False, False) & " ")
                                     Else
-                                        sbWork.Append("AND yWGS84 <= " & clsGlobalFunctions.FormatValue(dblY + 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access, False, False, False) & " AND yWGS84 >= " & clsGlobalFunctions.FormatValue(dblY - 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access, False, False, False) & " ")
+                                        sbWork.Append("AND yWGS84 <= " & Standard.Components.clsGlobalFunctions.FormatValue(dblY + 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, False, False, False) & " AND yWGS84 >= " & Standard.Components.clsGlobalFunctions.FormatValue(dblY - 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, False, False, False) & " ")
                                     End If
                                     sbWork.Append("AND (MTB <> " & lngMTB & " OR MTB IS NULL")
                                     If lngMTBQ > 0 Then
@@ -328,10 +328,10 @@ Partial Public Class clsDataMaintenance
                                 Case 2
                                     sbWork.Clear()
                                     sbWork.Append("UPDATE tblDaten SET " &
-                                            "MTB=" & clsGlobalFunctions.FormatValue(lngMTB, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access, False, False, False) & ", " &
-                                            "MTBQ=" & clsGlobalFunctions.FormatValue(lngMTBQ, False, True, "0", NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access, False, False, False) & ", " &
-                                            "Raster=" & clsGlobalFunctions.FormatValue(strRaster, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access, False, False, False) & ", " &
-                                            "Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection, True) & " "
+                                            "MTB=" & Standard.Components.clsGlobalFunctions.FormatValue(lngMTB, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, False, False, False) & ", " &
+                                            "MTBQ=" & Standard.Components.clsGlobalFunctions.FormatValue(lngMTBQ, False, True, "0", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, False, False, False) & ", " &
+                                            "Raster=" & Standard.Components.clsGlobalFunctions.FormatValue(strRaster, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, False, False, False) & ", " &
+                                            "Date_Changed=" & Standard.Components.clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection, True) & " "
                                             )
                                     If lngID_Toleranz = 1 Then
                                         sbWork.Append("WHERE (ID_Toleranz IN (1,0) OR ID_Toleranz IS NULL) ")
@@ -339,14 +339,14 @@ Partial Public Class clsDataMaintenance
                                         sbWork.Append("WHERE ID_Toleranz=" & lngID_Toleranz & " ")
                                     End If
                                     If dblX >= 0 Then
-                                        sbWork.Append("AND xWGS84 >= " & clsGlobalFunctions.FormatValue(dblX - 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access, False, False, False) & " AND xWGS84 <= " & clsGlobalFunctions.FormatValue(dblX + 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access, False, False, False) & " ")
+                                        sbWork.Append("AND xWGS84 >= " & Standard.Components.clsGlobalFunctions.FormatValue(dblX - 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, False, False, False) & " AND xWGS84 <= " & Standard.Components.clsGlobalFunctions.FormatValue(dblX + 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, False, False, False) & " ")
                                     Else
-                                        sbWork.Append("AND xWGS84 <= " & clsGlobalFunctions.FormatValue(dblX + 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access, False, False, False) & " AND xWGS84 >= " & clsGlobalFunctions.FormatValue(dblX - 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access, False, False, False) & " ")
+                                        sbWork.Append("AND xWGS84 <= " & Standard.Components.clsGlobalFunctions.FormatValue(dblX + 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, False, False, False) & " AND xWGS84 >= " & Standard.Components.clsGlobalFunctions.FormatValue(dblX - 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, False, False, False) & " ")
                                     End If
                                     If dblY >= 0 Then
-                                        sbWork.Append("AND yWGS84 >= " & clsGlobalFunctions.FormatValue(dblY - 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access, False, False, False) & " AND yWGS84 <= " & clsGlobalFunctions.FormatValue(dblY + 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access, False, False, False) & " ")
+                                        sbWork.Append("AND yWGS84 >= " & Standard.Components.clsGlobalFunctions.FormatValue(dblY - 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, False, False, False) & " AND yWGS84 <= " & Standard.Components.clsGlobalFunctions.FormatValue(dblY + 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, False, False, False) & " ")
                                     Else
-                                        sbWork.Append("AND yWGS84 <= " & clsGlobalFunctions.FormatValue(dblY + 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access, False, False, False) & " AND yWGS84 >= " & clsGlobalFunctions.FormatValue(dblY - 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access, False, False, False) & " ")
+                                        sbWork.Append("AND yWGS84 <= " & Standard.Components.clsGlobalFunctions.FormatValue(dblY + 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, False, False, False) & " AND yWGS84 >= " & Standard.Components.clsGlobalFunctions.FormatValue(dblY - 0.0000001, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, False, False, False) & " ")
                                     End If
                                     sbWork.Append("AND (MTB <> " & lngMTB & " OR MTB IS NULL")
                                     If lngMTBQ > 0 Then

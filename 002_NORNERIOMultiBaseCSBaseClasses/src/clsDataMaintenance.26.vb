@@ -169,7 +169,7 @@ Partial Public Class clsDataMaintenance
             ' Only MSSQL, Oracle and PostgreSQL get a text check. Any other DBMS leaves SQL
             ' empty, and the query below is skipped.
             Select Case DataBase.DBMS
-                Case Enums.eDBMS.MSSQLServer
+                Case Enums.eDBMS.eSQLServer
                     ' Unlike the numeric queries, the text types 5 and 21 are not filtered by
                     ' Bewertung or Grenze_A/Grenze_C.
                     SQL = "SELECT GUID_Bewertung AS GUID_Bewertung FROM tblFFHBewertung" & vbNewLine &
@@ -178,7 +178,7 @@ Partial Public Class clsDataMaintenance
                           "WHERE ID_DataType IN (5,21)" & vbNewLine &
                           "AND ISNULL(Wert_String,'')=''" & vbNewLine &
                           "AND ISNULL(CAST(Wert AS VARCHAR(MAX)),'') <> ''"
-                Case Enums.eDBMS.Oracle
+                Case Enums.eDBMS.eOracle
                     ' Oracle treats an empty string as NULL, so an empty Wert_String is tested
                     ' through NVL with a blank instead of comparing against ''.
                     SQL = "SELECT GUID_Bewertung AS GUID_Bewertung FROM tblFFHBewertung" & vbNewLine &
@@ -187,7 +187,7 @@ Partial Public Class clsDataMaintenance
                           "WHERE ID_DataType IN (5,21)" & vbNewLine &
                           "AND NVL(Wert_String,' ')=' '" & vbNewLine &
                           "AND NOT Wert IS NULL"
-                Case Enums.eDBMS.PostgreSQL
+                Case Enums.eDBMS.ePostGreSQL
                     SQL = "SELECT GUID_Bewertung AS GUID_Bewertung FROM tblFFHBewertung" & vbNewLine &
                           "INNER JOIN tblFFHKBS" & vbNewLine &
                           "ON tblFFHBewertung.ID_KBS = tblFFHKBS.ID_KBS" & vbNewLine &
@@ -233,21 +233,21 @@ Partial Public Class clsDataMaintenance
             Next
 
             Select Case DataBase.DBMS
-                Case Enums.eDBMS.MSSQLServer
+                Case Enums.eDBMS.eSQLServer
                     SQL = "SELECT GUID_Bewertung AS GUID_Bewertung FROM tblFFHLRTBewertung" & vbNewLine &
                           "INNER JOIN tblFFHKBSLRT" & vbNewLine &
                           "ON tblFFHLRTBewertung.ID_KBSLRT = tblFFHKBSLRT.ID_KBSLRT" & vbNewLine &
                           "WHERE ID_DataType IN (5,21)" & vbNewLine &
                           "AND ISNULL(Wert_String,'')=''" & vbNewLine &
                           "AND ISNULL(CAST(Wert AS VARCHAR(MAX)),'') <> ''"
-                Case Enums.eDBMS.Oracle
+                Case Enums.eDBMS.eOracle
                     SQL = "SELECT GUID_Bewertung AS GUID_Bewertung FROM tblFFHLRTBewertung" & vbNewLine &
                           "INNER JOIN tblFFHKBSLRT" & vbNewLine &
                           "ON tblFFHLRTBewertung.ID_KBSLRT = tblFFHKBSLRT.ID_KBSLRT" & vbNewLine &
                           "WHERE ID_DataType IN (5,21)" & vbNewLine &
                           "AND NVL(Wert_String,' ')=' '" & vbNewLine &
                           "AND NOT Wert IS NULL"
-                Case Enums.eDBMS.PostgreSQL
+                Case Enums.eDBMS.ePostGreSQL
                     SQL = "SELECT GUID_Bewertung AS GUID_Bewertung FROM tblFFHLRTBewertung" & vbNewLine &
                           "INNER JOIN tblFFHKBSLRT" & vbNewLine &
                           "ON tblFFHLRTBewertung.ID_KBSLRT = tblFFHKBSLRT.ID_KBSLRT" & vbNewLine &

@@ -6,11 +6,7 @@ Partial Public Class clsDataMaintenance
 
 #Region "Properties"
 
-       Private Property Application As clsApplication
-       Public Property DataBase As clsApplication_Database
 
-       Private Property Progress As Standard.Components.Forms.frmProgress
-       Public Property CancelRequested As Boolean
 
 #End Region
 

@@ -171,7 +171,7 @@ Partial Public Class clsDataMaintenance
             If Me.CancelRequested = True Then Exit Function
 
             ' Nur bei MSSQL durchführen
-            If DataBase.DBMS <> Enums.eDBMS.eMSSQL Then Exit Function
+            If DataBase.DBMS <> Enums.eDBMS.eSQLServer Then Exit Function
 
             ' Only the search gets the 180-second floor: a CommandTimeOut of 60 becomes 180,
             ' while 300 is kept. Each UPDATE below uses DataBase.CommandTimeOut unchanged.
@@ -236,12 +236,12 @@ Partial Public Class clsDataMaintenance
                     ' UPDATE ... FROM with a join is SQL Server syntax, which is why this step
                     ' runs only on MSSQL.
                     strSql.Append("UPDATE tblDatenZusatz ")
-                    strSql.Append("SET ID_Geschlecht=" & clsGlobalFunctions.NZ(dtrDataRow.Item("ID_Geschlecht"), 0) & " ")
+                    strSql.Append("SET ID_Geschlecht=" & Standard.Components.clsGlobalFunctions.NZ(dtrDataRow.Item("ID_Geschlecht"), 0) & " ")
                     strSql.Append("FROM tblDatenZusatz INNER JOIN tblDaten ON tblDatenZusatz.GUID_Daten = tblDaten.GUID_Daten ")
                     strSql.Append("WHERE ")
                     ' Single quotes are doubled so a ring number containing an apostrophe
                     ' stays inside the string literal.
-                    strSql.Append("tblDaten.Ringnummer = '" & CStr(clsGlobalFunctions.NZ(dtrDataRow.Item("Ringnummer"), "")).Replace("'", "''") & "' AND (tblDatenZusatz.ID_Geschlecht IS NULL OR ")
+                    strSql.Append("tblDaten.Ringnummer = '" & CStr(Standard.Components.clsGlobalFunctions.NZ(dtrDataRow.Item("Ringnummer"), "")).Replace("'", "''") & "' AND (tblDatenZusatz.ID_Geschlecht IS NULL OR ")
                     strSql.Append("tblDatenZusatz.ID_Geschlecht = 0) ")
                     ' Records with an active lock are never changed, the same rule used by
                     ' every count and update in this class.

@@ -63,7 +63,7 @@ Partial Public Class clsDataMaintenance
             ' The entries above use SQL shared by every DBMS. These branches differ in date
             ' functions and NULL handling, and DBMS values without a case add nothing here.
             Select Case DataBase.DBMS
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSAccess
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess
                     ' A NULL month needs its own entry because the mismatch test below never
                     ' matches a NULL Monat; a comparison with NULL is never true.
                     _UpdateFields.Add(New udtUpdateFields With {.TableName = "tblDaten", .FieldName = "Monat", .FieldValue = "Month(Datum)", .WhereClause = "Monat IS NULL AND NOT Datum IS NULL AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)"})
@@ -98,7 +98,7 @@ Partial Public Class clsDataMaintenance
                         _UpdateFields.Add(New udtUpdateFields With {.TableName = "tblDaten", .FieldName = "User_Anzahl ", .FieldValue = "NULL", .WhereClause = "NOT User_Anzahl IS NULL AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)"})
                     End If
 
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSSQLServer
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                     ' Date_Changed=GETDATE() rides along in the value and is stamped by the
                     ' server when the update runs, not when the list is built.
                     _UpdateFields.Add(New udtUpdateFields With {.TableName = "tblDaten", .FieldName = "Monat", .FieldValue = "Month(Datum), Date_Changed=GETDATE()", .WhereClause = "Monat IS NULL AND NOT Datum IS NULL AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)"})
@@ -121,7 +121,7 @@ Partial Public Class clsDataMaintenance
                     _UpdateFields.Add(New udtUpdateFields With {.TableName = "tblDaten", .FieldName = "Raster", .FieldValue = "NULL", .WhereClause = "Raster='' AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)"})
                     _UpdateFields.Add(New udtUpdateFields With {.TableName = "tblDaten", .FieldName = "LAEARaster", .FieldValue = "NULL", .WhereClause = "LAEARaster='' AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)"})
 
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.PostgreSQL
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                     ' EXTRACT returns a number, for example 3 for a March date.
                     _UpdateFields.Add(New udtUpdateFields With {.TableName = "tblDaten", .FieldName = "Monat", .FieldValue = "EXTRACT(MONTH FROM Datum),Date_Changed=NOW()", .WhereClause = "Monat IS NULL AND NOT Datum IS NULL AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)"})
                     _UpdateFields.Add(New udtUpdateFields With {.TableName = "tblDaten", .FieldName = "Jahr", .FieldValue = "EXTRACT(YEAR FROM Datum),Date_Changed=NOW()", .WhereClause = "Jahr IS NULL AND NOT Datum IS NULL AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)"})
@@ -137,7 +137,7 @@ Partial Public Class clsDataMaintenance
                     _UpdateFields.Add(New udtUpdateFields With {.TableName = "tblDaten", .FieldName = "Raster", .FieldValue = "NULL", .WhereClause = "Raster='' AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)"})
                     _UpdateFields.Add(New udtUpdateFields With {.TableName = "tblDaten", .FieldName = "LAEARaster", .FieldValue = "NULL", .WhereClause = "LAEARaster='' AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)"})
 
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
                     ' TO_CHAR returns text, for example '03' for a March date and four digits
                     ' for the year.
                     _UpdateFields.Add(New udtUpdateFields With {.TableName = DataBase.Schema & "tblDaten", .FieldName = "Monat", .FieldValue = "TO_CHAR(Datum, 'MM')", .WhereClause = "Monat IS NULL AND NOT Datum IS NULL AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)"})
@@ -157,7 +157,7 @@ Partial Public Class clsDataMaintenance
             ' one update per old GUID, then adds entries that undelete and unhide targets
             ' still referenced.
             Select Case DataBase.DBMS
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSAccess, NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSSQLServer
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                     ' Records with a lock entry above type 0 are left out both when the old
                     ' GUIDs are gathered and in each update's WHERE, so a locked record keeps
                     ' its old link.
@@ -376,7 +376,7 @@ Partial Public Class clsDataMaintenance
             Select Case DataBase.DBMS
                 ' MSDataService runs this block too, though neither block above has a branch
                 ' for it.
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSAccess, NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSSQLServer, NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSDataService
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer, NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSDataService
 
                     ' The counter starts at zero on each build and is shared by every table in
                     ' the loop.

@@ -111,18 +111,18 @@ Partial Public Class clsDataMaintenance
 
             'Alle SQL-Statements auslesen aus der Datenbank bzw. aus Konfigurationsdateien
             Select Case Me.DataBase.DBMS
-                Case eDBMS.MicrosoftAccess
+                Case eDBMS.eAccess
                     ' A RefVersion_Min or RefVersion_Max of 0 means no bound. Example: at table
                     ' version 30, a row with Min 25 and Max 0 is read, and a row with Max 28 is
                     ' not.
                     rsData = _App.NetObjects.Access.GetDataSet(DataBase.OLEDBConnection, "SELECT tblSQL.ID_SQL, tblSQL.sSQLAccess AS SQLStatement FROM tblSQL WHERE Flag_Deleted=0 AND (RefVersion_Min=0 OR RefVersion_Min <= " & _App.Database.DataBaseTableVersion & ") AND (RefVersion_Max=0 OR RefVersion_Max >= " & _App.Database.DataBaseTableVersion & ")", DataBase.CommandTimeOut, False, DataBase.OLEDBTransaction, True, 0)
-                Case eDBMS.OracleODBC
+                Case eDBMS.eOracle
                     rsData = _App.NetObjects.Access.GetDataSet(DataBase.OLEDBConnection, "SELECT tblSQL.ID_SQL, tblSQL.sSQLOracle AS SQLStatement FROM tblSQL WHERE Flag_Deleted=0 AND (RefVersion_Min=0 OR RefVersion_Min <= " & _App.Database.DataBaseTableVersion & ") AND (RefVersion_Max=0 OR RefVersion_Max >= " & _App.Database.DataBaseTableVersion & ")", DataBase.CommandTimeOut, False, DataBase.OLEDBTransaction, True, 0)
-                Case eDBMS.SQLServerODBC, eDBMS.SQLServerNativeClient11
+                Case eDBMS.eSQLServer, eDBMS.eSQLServer
                     rsData = _App.NetObjects.Access.GetDataSet(DataBase.OLEDBConnection, "SELECT tblSQL.ID_SQL, tblSQL.sSQLServer AS SQLStatement FROM tblSQL WHERE Flag_Deleted=0 AND (RefVersion_Min=0 OR RefVersion_Min <= " & _App.Database.DataBaseTableVersion & ") AND (RefVersion_Max=0 OR RefVersion_Max >= " & _App.Database.DataBaseTableVersion & ")", DataBase.CommandTimeOut, False, DataBase.OLEDBTransaction, True, 0)
-                Case eDBMS.PostGreSQLODBC
+                Case eDBMS.ePostGreSQL
                     rsData = _App.NetObjects.Access.GetDataSet(DataBase.OLEDBConnection, "SELECT tblSQL.ID_SQL, tblSQL.sSQLPostgreSQL AS SQLStatement FROM tblSQL WHERE Flag_Deleted=0 AND (RefVersion_Min=0 OR RefVersion_Min <= " & _App.Database.DataBaseTableVersion & ") AND (RefVersion_Max=0 OR RefVersion_Max >= " & _App.Database.DataBaseTableVersion & ")", DataBase.CommandTimeOut, False, DataBase.OLEDBTransaction, True, 0)
-                Case eDBMS.MySQLODBC
+                Case eDBMS.eMySQL
                     rsData = _App.NetObjects.Access.GetDataSet(DataBase.OLEDBConnection, "SELECT tblSQL.ID_SQL, tblSQL.sSQLMySQL AS SQLStatement FROM tblSQL WHERE Flag_Deleted=0 AND (RefVersion_Min=0 OR RefVersion_Min <= " & _App.Database.DataBaseTableVersion & ") AND (RefVersion_Max=0 OR RefVersion_Max >= " & _App.Database.DataBaseTableVersion & ")", DataBase.CommandTimeOut, False, DataBase.OLEDBTransaction, True, 0)
             End Select
 
@@ -139,7 +139,7 @@ Partial Public Class clsDataMaintenance
                                                                 DataBase.CommandTimeOut, Me.DataBase.OLEDBTransaction, True)
             ' The two branches differ only in the NULL test. The monitoring step repeats the same
             ' filter, so both places must change together.
-            If Me.DataBase.DBMS <> eDBMS.OracleODBC Then
+            If Me.DataBase.DBMS <> eDBMS.eOracle Then
                 lngMonitoringCount = _App.NetObjects.Access.DCount(DataBase.OLEDBConnection, "*", "tblMonitoringDaten INNER JOIN tblMonitoringParameter ON tblMonitoringDaten.ID_Parameter=tblMonitoringParameter.ID_Parameter", "ID_Datentyp=4 AND NOT Wert IS NULL AND Wert <> '' AND (Wert_Long IS NULL OR Wert_Long=0)",
                                                                 DataBase.CommandTimeOut, Me.DataBase.OLEDBTransaction, False)
             Else
@@ -152,7 +152,7 @@ Partial Public Class clsDataMaintenance
             ' duplicated value, not per row. Oracle tests NOT NULL because Oracle stores '' as
             ' NULL.
             If _App.Version.AppEdition = clsEnums.eAppEdition.BirdBase Then
-                If Me.DataBase.DBMS <> eDBMS.OracleODBC Then
+                If Me.DataBase.DBMS <> eDBMS.eOracle Then
                     intAktenzeichenDoppelt = _App.NetObjects.Access.DCount(DataBase.OLEDBConnection, "*", "(SELECT MIN(Aktenzeichen) AS Aktenzeichen, COUNT(Aktenzeichen) AS Anzahl FROM tblDatenZusatz WHERE Aktenzeichen <> '' GROUP BY Aktenzeichen) A", "A.Anzahl > 1",
                                                                     DataBase.CommandTimeOut, Me.DataBase.OLEDBTransaction, False)
                 Else
@@ -481,7 +481,7 @@ Partial Public Class clsDataMaintenance
                 ' fewer rows, so the SET must move each row out of the WHERE clause. A target find
                 ' type that still matches the filter would never finish.
                 Select Case DataBase.DBMS
-                    Case eDBMS.SQLServerODBC
+                    Case eDBMS.eSQLServer
                         Do
                             intUntilLoopCount = _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE TOP (10000) tblDaten SET ID_FundTyp=" & eFundType.Fund_Beringung & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE (ID_FundTyp IS NULL OR ID_FundTyp=0) AND Flag_Beringung=1",
                                                              DataBase.CommandTimeOut, DataBase.OLEDBTransaction, False)
@@ -501,7 +501,7 @@ Partial Public Class clsDataMaintenance
                 End If
 
                 Select Case DataBase.DBMS
-                    Case eDBMS.SQLServerODBC
+                    Case eDBMS.eSQLServer
                         Do
                             intUntilLoopCount = _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE TOP (10000) tblDaten SET ID_FundTyp=" & eFundType.Fund_Ringablesung & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE (ID_FundTyp IS NULL OR ID_FundTyp=0) AND (Flag_Beringung=0 OR Flag_Beringung IS NULL) AND ID_AddIN IN (13,14)",
                                                              DataBase.CommandTimeOut, DataBase.OLEDBTransaction, False)
@@ -526,7 +526,7 @@ Partial Public Class clsDataMaintenance
                 End If
 
                 Select Case DataBase.DBMS
-                    Case eDBMS.SQLServerODBC
+                    Case eDBMS.eSQLServer
                         Do
                             intUntilLoopCount = _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE TOP (10000) tblDaten SET ID_FundTyp=" & eFundType.Fund_Beringung & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE ID_Fundtyp=260 AND ID_AddIn IN (13,14)",
                                                             DataBase.CommandTimeOut, DataBase.OLEDBTransaction, False)
@@ -548,7 +548,7 @@ Partial Public Class clsDataMaintenance
                 End If
 
                 Select Case DataBase.DBMS
-                    Case eDBMS.SQLServerODBC
+                    Case eDBMS.eSQLServer
                         Do
                             intUntilLoopCount = _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE TOP (10000) tblDaten SET ID_FundTyp=" & eFundType.Fund_Ringablesung & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE ID_Fundtyp=261 AND ID_AddIn IN (13,14)",
                                                             DataBase.CommandTimeOut, DataBase.OLEDBTransaction, False)
@@ -569,7 +569,7 @@ Partial Public Class clsDataMaintenance
                     Me.Progress.FooterText = "Beringungen werden aktualisiert (Umberingungen)"
                 End If
                 Select Case DataBase.DBMS
-                    Case eDBMS.SQLServerODBC
+                    Case eDBMS.eSQLServer
                         Do
                             intUntilLoopCount = _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE TOP (10000) tblDaten SET ID_FundTyp=" & eFundType.Fund_Umberingung & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE ID_Fundtyp=262 AND ID_AddIn IN (13,14)",
                                                             DataBase.CommandTimeOut, DataBase.OLEDBTransaction, False)
@@ -590,7 +590,7 @@ Partial Public Class clsDataMaintenance
                     Me.Progress.FooterText = "Beringungen werden aktualisiert (Ringablesungen)"
                 End If
                 Select Case DataBase.DBMS
-                    Case eDBMS.SQLServerODBC
+                    Case eDBMS.eSQLServer
                         Do
                             intUntilLoopCount = _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE TOP (10000) tblDaten SET ID_FundTyp=" & eFundType.Fund_Ringablesung & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE ID_Fundtyp=263 AND ID_AddIn IN (13,14)",
                                                             DataBase.CommandTimeOut, DataBase.OLEDBTransaction, False)
@@ -612,7 +612,7 @@ Partial Public Class clsDataMaintenance
                 End If
 
                 Select Case DataBase.DBMS
-                    Case eDBMS.SQLServerODBC
+                    Case eDBMS.eSQLServer
                         Do
                             intUntilLoopCount = _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE TOP (10000) tblDaten SET ID_FundTyp=" & eFundType.Fund_Ringablesung & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE ID_Fundtyp=543 AND ID_AddIn IN (13,14)",
                                                                 DataBase.CommandTimeOut, DataBase.OLEDBTransaction, False)
@@ -658,15 +658,15 @@ Partial Public Class clsDataMaintenance
                 _App.NetObjects.Access.ExistField(Me.DataBase.OLEDBConnection, "tblAufnahme", "KoordinateGenehmigung", Me.DataBase.OLEDBTransaction) Then
                 RaiseEvent LogAction("DoWork_StandardSQL: Aufnahme Lagebeschreibung")
                 Select Case DataBase.DBMS
-                    Case eDBMS.SQLServerODBC
+                    Case eDBMS.eSQLServer
                         _App.NetObjects.Access.Execute(DataBase.OLEDBConnection,
                                                     "UPDATE tblAufnahme SET Lagebeschreibung=KoordinateGenehmigung, KoordinateGenehmigung=NULL WHERE NOT KoordinateGenehmigung IS NULL",
                                                     DataBase.CommandTimeOut, DataBase.OLEDBTransaction, True)
-                    Case eDBMS.OracleODBC
+                    Case eDBMS.eOracle
                         _App.NetObjects.Access.Execute(DataBase.OLEDBConnection,
                                                     "UPDATE tblAufnahme SET Lagebeschreibung=KoordinateGenehmigung, KoordinateGenehmigung='' WHERE NOT KoordinateGenehmigung=''",
                                                     DataBase.CommandTimeOut, DataBase.OLEDBTransaction, True)
-                    Case eDBMS.PostGreSQLODBC
+                    Case eDBMS.ePostGreSQL
                         _App.NetObjects.Access.Execute(DataBase.OLEDBConnection,
                                                     "UPDATE tblAufnahme SET Lagebeschreibung=KoordinateGenehmigung, KoordinateGenehmigung=NULL WHERE NOT KoordinateGenehmigung IS NULL",
                                                     DataBase.CommandTimeOut, DataBase.OLEDBTransaction, True)
@@ -699,7 +699,7 @@ Partial Public Class clsDataMaintenance
                 ElseIf clsGlobalFunctions.IsNumber(strValue.Trim) And strValue.Contains(",") = False And strValue.Contains(".") = False Then
                     Me._LastDebugInfo = "DoWork_StandardSQL: Aktualisiere Anzahl-Werte (" & strValue & ")"
                     Select Case DataBase.DBMS
-                        Case eDBMS.SQLServerODBC
+                        Case eDBMS.eSQLServer
                             Do
                                 ' Setting Anzahl to NULL removes each updated row from the WHERE
                                 ' clause. Each batch of 5000 shrinks what remains, and the loop
@@ -707,7 +707,7 @@ Partial Public Class clsDataMaintenance
                                 intUntilLoopCount = _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE TOP (5000) tblDaten SET Anzahl_Min=" & CInt(strValue.Trim) & ",Anzahl_Max=NULL,Anzahl=NULL,ID_GenauigkeitAnzahl=" & 256 & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE Anzahl='" & strValue.Replace("'", "''") & "'",
                                                                 DataBase.CommandTimeOut, Me.DataBase.OLEDBTransaction, False)
                             Loop Until intUntilLoopCount <= 0
-                        Case eDBMS.OracleODBC, eDBMS.PostGreSQLODBC
+                        Case eDBMS.eOracle, eDBMS.ePostGreSQL
                             ' On Oracle and PostgreSQL the text is matched through UPPER, so case
                             ' is ignored. The other branches compare plainly, so case follows the
                             ' column's collation.
@@ -721,12 +721,12 @@ Partial Public Class clsDataMaintenance
                 ElseIf strValue.ToLower.Contains("c1") Then
                     Me._LastDebugInfo = "DoWork_StandardSQL: Aktualisiere Anzahl-Werte (" & strValue & ")"
                     Select Case DataBase.DBMS
-                        Case eDBMS.SQLServerODBC
+                        Case eDBMS.eSQLServer
                             Do
                                 intUntilLoopCount = _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE TOP (5000) tblDaten SET Anzahl_Min=NULL,Anzahl_Max=NULL,Anzahl=NULL,ID_GenauigkeitAnzahl=0,ID_Nachweissicherheit=" & eNachweisSicherheit.NachweisAufKey & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE Anzahl='" & strValue.Replace("'", "''") & "'",
                                                                 DataBase.CommandTimeOut, Me.DataBase.OLEDBTransaction, False)
                             Loop Until intUntilLoopCount <= 0
-                        Case eDBMS.OracleODBC, eDBMS.PostGreSQLODBC
+                        Case eDBMS.eOracle, eDBMS.ePostGreSQL
                             _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE tblDaten SET Anzahl_Min=NULL,Anzahl_Max=NULL,Anzahl=NULL,ID_GenauigkeitAnzahl=0,ID_Nachweissicherheit=" & eNachweisSicherheit.NachweisAufKey & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE UPPER(Anzahl)=UPPER('" & strValue.Replace("'", "''") & "')",
                                                                 DataBase.CommandTimeOut, Me.DataBase.OLEDBTransaction, False)
                         Case Else
@@ -736,12 +736,12 @@ Partial Public Class clsDataMaintenance
                 ElseIf strValue.ToLower.Contains("c2") Then
                     Me._LastDebugInfo = "DoWork_StandardSQL: Aktualisiere Anzahl-Werte (" & strValue & ")"
                     Select Case DataBase.DBMS
-                        Case eDBMS.SQLServerODBC
+                        Case eDBMS.eSQLServer
                             Do
                                 intUntilLoopCount = _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE TOP (5000) tblDaten SET Anzahl_Min=NULL,Anzahl_Max=NULL,Anzahl=NULL,ID_GenauigkeitAnzahl=0,ID_Nachweissicherheit=" & eNachweisSicherheit.NachweisNummerAngepasst & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE Anzahl='" & strValue.Replace("'", "''") & "'",
                                                                 DataBase.CommandTimeOut, Me.DataBase.OLEDBTransaction, False)
                             Loop Until intUntilLoopCount <= 0
-                        Case eDBMS.OracleODBC, eDBMS.PostGreSQLODBC
+                        Case eDBMS.eOracle, eDBMS.ePostGreSQL
                             _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE tblDaten SET Anzahl_Min=NULL,Anzahl_Max=NULL,Anzahl=NULL,ID_GenauigkeitAnzahl=0,ID_Nachweissicherheit=" & eNachweisSicherheit.NachweisNummerAngepasst & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE UPPER(Anzahl)=UPPER('" & strValue.Replace("'", "''") & "')",
                                                                 DataBase.CommandTimeOut, Me.DataBase.OLEDBTransaction, False)
                         Case Else
@@ -751,12 +751,12 @@ Partial Public Class clsDataMaintenance
                 ElseIf strValue.ToLower.Contains("c3") Then
                     Me._LastDebugInfo = "DoWork_StandardSQL: Aktualisiere Anzahl-Werte (" & strValue & ")"
                     Select Case DataBase.DBMS
-                        Case eDBMS.SQLServerODBC
+                        Case eDBMS.eSQLServer
                             Do
                                 intUntilLoopCount = _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE TOP (5000) tblDaten SET Anzahl_Min=NULL,Anzahl_Max=NULL,Anzahl=NULL,ID_GenauigkeitAnzahl=0,ID_Nachweissicherheit=" & eNachweisSicherheit.NachweisKeineAngabe & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE Anzahl='" & strValue.Replace("'", "''") & "'",
                                                                 DataBase.CommandTimeOut, Me.DataBase.OLEDBTransaction, False)
                             Loop Until intUntilLoopCount <= 0
-                        Case eDBMS.OracleODBC, eDBMS.PostGreSQLODBC
+                        Case eDBMS.eOracle, eDBMS.ePostGreSQL
                             _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE tblDaten SET Anzahl_Min=NULL,Anzahl_Max=NULL,Anzahl=NULL,ID_GenauigkeitAnzahl=0,ID_Nachweissicherheit=" & eNachweisSicherheit.NachweisKeineAngabe & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE UPPER(Anzahl)=UPPER('" & strValue.Replace("'", "''") & "')",
                                                                 DataBase.CommandTimeOut, Me.DataBase.OLEDBTransaction, False)
                         Case Else
@@ -787,12 +787,12 @@ Partial Public Class clsDataMaintenance
 
                         If blnIsNumber Then
                             Select Case DataBase.DBMS
-                                Case eDBMS.SQLServerODBC
+                                Case eDBMS.eSQLServer
                                     Do
                                         intUntilLoopCount = _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE TOP (5000) tblDaten SET Anzahl_Min=" & CInt(strArray(0).Trim) & ",Anzahl_Max=" & CInt(strArray(1).Trim) & ",Anzahl=NULL,ID_GenauigkeitAnzahl=" & 319 & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE Anzahl='" & strValue.Replace("'", "''") & "'",
                                                                         DataBase.CommandTimeOut, Me.DataBase.OLEDBTransaction, False)
                                     Loop Until intUntilLoopCount <= 0
-                                Case eDBMS.OracleODBC, eDBMS.PostGreSQLODBC
+                                Case eDBMS.eOracle, eDBMS.ePostGreSQL
                                     _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE tblDaten SET Anzahl_Min=" & CInt(strArray(0).Trim) & ",Anzahl_Max=" & CInt(strArray(1).Trim) & ",Anzahl=NULL,ID_GenauigkeitAnzahl=" & 319 & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE UPPER(Anzahl)=UPPER('" & strValue.Replace("'", "''") & "')",
                                                                         DataBase.CommandTimeOut, Me.DataBase.OLEDBTransaction, False)
                                 Case Else
@@ -819,12 +819,12 @@ Partial Public Class clsDataMaintenance
                         If clsGlobalFunctions.IsNumber(strID.Trim) And strID.Contains(",") = False And strID.Contains(".") = False Then
 
                             Select Case DataBase.DBMS
-                                Case eDBMS.SQLServerODBC
+                                Case eDBMS.eSQLServer
                                     Do
                                         intUntilLoopCount = _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE TOP (5000) tblDaten SET Anzahl_Min=" & CInt(strID.Trim) & ",Anzahl_Max=NULL,Anzahl=NULL,ID_GenauigkeitAnzahl=" & 257 & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE Anzahl='" & strValue.Replace("'", "''") & "'",
                                                                         DataBase.CommandTimeOut, Me.DataBase.OLEDBTransaction, False)
                                     Loop Until intUntilLoopCount <= 0
-                                Case eDBMS.OracleODBC, eDBMS.PostGreSQLODBC
+                                Case eDBMS.eOracle, eDBMS.ePostGreSQL
                                     _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE tblDaten SET Anzahl_Min=" & CInt(strID.Trim) & ",Anzahl_Max=NULL,Anzahl=NULL,ID_GenauigkeitAnzahl=" & 257 & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE UPPER(Anzahl)=UPPER('" & strValue.Replace("'", "''") & "')",
                                                                         DataBase.CommandTimeOut, Me.DataBase.OLEDBTransaction, False)
                                 Case Else
@@ -847,12 +847,12 @@ Partial Public Class clsDataMaintenance
                         If clsGlobalFunctions.IsNumber(strID.Trim) And strID.Contains(",") = False And strID.Contains(".") = False Then
 
                             Select Case DataBase.DBMS
-                                Case eDBMS.SQLServerODBC
+                                Case eDBMS.eSQLServer
                                     Do
                                         intUntilLoopCount = _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE TOP (5000) tblDaten SET Anzahl_Min=" & CInt(strID.Trim) & ",Anzahl_Max=NULL,Anzahl=NULL,ID_GenauigkeitAnzahl=" & 258 & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE Anzahl='" & strValue.Replace("'", "''") & "'",
                                                                         DataBase.CommandTimeOut, Me.DataBase.OLEDBTransaction, False)
                                     Loop Until intUntilLoopCount <= 0
-                                Case eDBMS.OracleODBC, eDBMS.PostGreSQLODBC
+                                Case eDBMS.eOracle, eDBMS.ePostGreSQL
                                     _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE tblDaten SET Anzahl_Min=" & CInt(strID.Trim) & ",Anzahl_Max=NULL,Anzahl=NULL,ID_GenauigkeitAnzahl=" & 258 & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE UPPER(Anzahl)=UPPER('" & strValue.Replace("'", "''") & "')",
                                                                         DataBase.CommandTimeOut, Me.DataBase.OLEDBTransaction, False)
                                 Case Else
@@ -870,7 +870,7 @@ Partial Public Class clsDataMaintenance
                     Me._LastDebugInfo = "DoWork_StandardSQL: Aktualisiere Anzahl-Werte (Restbestand: " & strValue & ")"
                     'Alle weiteren strValue in Details umziehen
                     Select Case DataBase.DBMS
-                        Case eDBMS.OracleODBC, eDBMS.PostGreSQLODBC
+                        Case eDBMS.eOracle, eDBMS.ePostGreSQL
                             rsData = _App.NetObjects.Access.GetDataSet(DataBase.OLEDBConnection, "SELECT DISTINCT Details AS Details FROM tblDaten WHERE UPPER(Anzahl)=UPPER('" & strValue.Replace("'", "''") & "')",
                                                 DataBase.CommandTimeOut, False, Me.DataBase.OLEDBTransaction, False, 0)
                         Case Else
@@ -883,7 +883,7 @@ Partial Public Class clsDataMaintenance
                     For Each rData As DataRow In rsData.Tables(0).Rows
                         If clsGlobalFunctions.NZ(rData("Details"), "") <> "" Then
                             Select Case DataBase.DBMS
-                                Case eDBMS.SQLServerODBC
+                                Case eDBMS.eSQLServer
                                     Do
                                         ' The count text is appended to the existing Details.
                                         ' Example: Details "Nest" with Anzahl "viele" becomes
@@ -891,7 +891,7 @@ Partial Public Class clsDataMaintenance
                                         intUntilLoopCount = _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE TOP (5000) tblDaten SET Anzahl_Min=NULL,Anzahl_Max=NULL,Anzahl=NULL,ID_GenauigkeitAnzahl=0,Details='" & clsGlobalFunctions.NZ(rData("Details"), "").ToString.Replace("'", "''") & ", Anzahl: " & strValue.Replace("'", "''") & "'" & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE Anzahl='" & strValue.Replace("'", "''") & "' AND Details='" & clsGlobalFunctions.NZ(rData("Details"), "").ToString.Replace("'", "''") & "'",
                                                                 DataBase.CommandTimeOut, Me.DataBase.OLEDBTransaction, False)
                                     Loop Until intUntilLoopCount <= 0
-                                Case eDBMS.OracleODBC, eDBMS.PostGreSQLODBC
+                                Case eDBMS.eOracle, eDBMS.ePostGreSQL
                                     _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE tblDaten SET Anzahl_Min=NULL,Anzahl_Max=NULL,Anzahl=NULL,ID_GenauigkeitAnzahl=0,Details='" & clsGlobalFunctions.NZ(rData("Details"), "").ToString.Replace("'", "''") & ", Anzahl: " & strValue.Replace("'", "''") & "'" & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE UPPER(Anzahl)=UPPER('" & strValue.Replace("'", "''") & "') AND UPPER(Details)=UPPER('" & clsGlobalFunctions.NZ(rData("Details"), "").ToString.Replace("'", "''") & "')",
                                                         DataBase.CommandTimeOut, Me.DataBase.OLEDBTransaction, False)
                                 Case Else
@@ -900,13 +900,13 @@ Partial Public Class clsDataMaintenance
                             End Select
                         Else
                             Select Case DataBase.DBMS
-                                Case eDBMS.SQLServerODBC
+                                Case eDBMS.eSQLServer
                                     Do
                                         ' A record without Details gets the count text alone.
                                         intUntilLoopCount = _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE TOP (5000) tblDaten SET Anzahl_Min=NULL,Anzahl_Max=NULL,Anzahl=NULL,ID_GenauigkeitAnzahl=0,Details='" & strValue.Replace("'", "''") & "',Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE Anzahl='" & strValue.Replace("'", "''") & "' AND (Details='' OR Details IS NULL)",
                                                                         DataBase.CommandTimeOut, Me.DataBase.OLEDBTransaction, False)
                                     Loop Until intUntilLoopCount <= 0
-                                Case eDBMS.OracleODBC, eDBMS.PostGreSQLODBC
+                                Case eDBMS.eOracle, eDBMS.ePostGreSQL
                                     ' The Oracle and PostgreSQL branches test only Details IS
                                     ' NULL. The other branches also accept ''.
                                     _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE tblDaten SET Anzahl_Min=NULL,Anzahl_Max=NULL,Anzahl=NULL,ID_GenauigkeitAnzahl=0,Details='" & strValue.Replace("'", "''") & "',Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE UPPER(Anzahl)=UPPER('" & strValue.Replace("'", "''") & "') AND Details IS NULL",
@@ -937,7 +937,7 @@ Partial Public Class clsDataMaintenance
                     ' ID from the latest successful lookup is used.
                     If objNewArt.ArtFromString(udtNegativData.Negativnachweis, udtNegativData.ID_Kategorie, False) Then
                         Select Case DataBase.DBMS
-                            Case eDBMS.OracleODBC, eDBMS.PostGreSQLODBC
+                            Case eDBMS.eOracle, eDBMS.ePostGreSQL
                                 ' The UPDATE must come before the DELETE, because its subquery
                                 ' finds the records through the matching tblDetails rows. Deleting
                                 ' first would leave nothing to match. Matching is case-insensitive
@@ -969,7 +969,7 @@ Partial Public Class clsDataMaintenance
                         ' other DBMS the names stay in tblDatenZusatz, although the progress step
                         ' above has already been counted.
                         Select Case DataBase.DBMS
-                            Case eDBMS.SQLServerODBC
+                            Case eDBMS.eSQLServer
                                 Do
                                     ' The tblDaten update runs first and the clearing second.
                                     ' Clearing sets the source name to '', which drops those rows
@@ -981,7 +981,7 @@ Partial Public Class clsDataMaintenance
                                     If DataBase.Execute("UPDATE tblDaten SET Erfassungsname='" & strValue.Replace("'", "''") & "' WHERE GUID_Daten IN (SELECT TOP 500 GUID_Daten FROM tblDatenZusatz WHERE Erfassungsname='" & strValue.Replace("'", "''") & "' ORDER BY GUID_Daten)") = 0 Then Exit Do
                                     DataBase.Execute("UPDATE tblDatenZusatz SET Erfassungsname='' WHERE GUID_Daten IN (SELECT TOP 500 GUID_Daten FROM tblDatenZusatz WHERE Erfassungsname='" & strValue.Replace("'", "''") & "' ORDER BY GUID_Daten)")
                                 Loop
-                            Case eDBMS.PostGreSQLODBC
+                            Case eDBMS.ePostGreSQL
                                 Do
                                     ' This is the same two-step batch as on SQL Server, matched
                                     ' case-insensitively through UPPER. LIMIT 500 sets the batch
@@ -989,7 +989,7 @@ Partial Public Class clsDataMaintenance
                                     If DataBase.Execute("UPDATE tblDaten SET Erfassungsname='" & strValue.Replace("'", "''") & "' WHERE GUID_Daten IN (SELECT GUID_Daten FROM tblDatenZusatz WHERE UPPER(Erfassungsname)=UPPER('" & strValue.Replace("'", "''") & "') LIMIT 500)") = 0 Then Exit Do
                                     DataBase.Execute("UPDATE tblDatenZusatz SET Erfassungsname='' WHERE GUID_Daten IN (SELECT GUID_Daten FROM tblDatenZusatz WHERE UPPER(Erfassungsname)=UPPER('" & strValue.Replace("'", "''") & "') LIMIT 500)")
                                 Loop
-                            Case eDBMS.OracleODBC
+                            Case eDBMS.eOracle
                                 Do
                                     ' ROWNUM < 500 takes at most 499 rows per batch. Matching is
                                     ' case-insensitive through UPPER.
@@ -1006,7 +1006,7 @@ Partial Public Class clsDataMaintenance
             ' that detail is the source the fill step reads. Records without one keep the
             ' placeholder, so each run ends in the same state. Locked records are skipped.
             Select Case DataBase.DBMS
-                Case eDBMS.OracleODBC, eDBMS.PostGreSQLODBC
+                Case eDBMS.eOracle, eDBMS.ePostGreSQL
                     _strSQL.Clear()
                     _strSQL.Append("UPDATE tblDaten SET Erfassungsname=NULL, Date_Changed=" & clsGlobalFunctions.FormatDate(Now, Me.DataBase.OLEDBConnection, True))
                     _strSQL.Append(" WHERE UPPER(Erfassungsname) LIKE UPPER('- Nicht eingepflegte Art -') AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0) AND GUID_Daten IN (SELECT GUID_Daten FROM tblDetails WHERE ID_UF=3)")
@@ -1053,11 +1053,11 @@ Partial Public Class clsDataMaintenance
             ' above zero.
             _strSQL.Clear()
             Select Case DataBase.DBMS
-                Case eDBMS.OracleODBC
+                Case eDBMS.eOracle
                     _strSQL.Append("NVL(Erfassungsname,' ')=' ' AND ID_Art IN (SELECT ID_Art FROM tblArten) AND ID_Art < 10000001 AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)")
-                Case eDBMS.PostGreSQLODBC
+                Case eDBMS.ePostGreSQL
                     _strSQL.Append("COALESCE(Erfassungsname,'')='' AND ID_Art IN (SELECT ID_Art FROM tblArten) AND ID_Art < 10000001 AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)")
-                Case eDBMS.SQLServerODBC
+                Case eDBMS.eSQLServer
                     _strSQL.Append("ISNULL(Erfassungsname,'')='' AND ID_Art IN (SELECT ID_Art FROM tblArten) AND ID_Art < 10000001 AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)")
                 Case Else
                     _strSQL.Append("(Erfassungsname='' OR Erfassungsname IS NULL) AND ID_Art IN (SELECT ID_Art FROM tblArten) AND ID_Art < 10000001 AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)")
@@ -1081,7 +1081,7 @@ Partial Public Class clsDataMaintenance
 
                 _strSQL.Clear()
                 Select Case DataBase.DBMS
-                    Case eDBMS.OracleODBC
+                    Case eDBMS.eOracle
                         _strSQL.Append("UPDATE tblDaten d SET (d.Erfassungsname, d.Date_Changed) = ")
                         ' Oracle uses a correlated subquery instead of a join. A record whose
                         ' ID_Art has no row in tblArten therefore gets NULL from the subquery.
@@ -1090,7 +1090,7 @@ Partial Public Class clsDataMaintenance
                         _strSQL.Append("(SELECT TRIM(NVL(a.Art_wissenschaftlich, ' ') || ' ' || NVL(a.Autor, ' ')), SYSDATE FROM tblArten a WHERE a.ID_Art = d.ID_Art) ")
                         _strSQL.Append("WHERE NVL(d.Erfassungsname, ' ') = ' ' AND d.ID_Art < 9999991 AND NOT d.GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0) AND ROWNUM <= 10001")
 
-                    Case eDBMS.PostGreSQLODBC
+                    Case eDBMS.ePostGreSQL
                         _strSQL.Append("WITH cte AS (SELECT d.ID_Daten FROM tblDaten d JOIN tblArten a ON d.ID_Art = a.ID_Art WHERE COALESCE(d.Erfassungsname,'')='' AND d.ID_Art < 9999991 AND NOT d.GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0) LIMIT 10000)")
                         _strSQL.Append("UPDATE tblDaten d ")
                         ' The name is the scientific name plus the author, trimmed so that a
@@ -1101,7 +1101,7 @@ Partial Public Class clsDataMaintenance
                         _strSQL.Append("FROM tblArten a WHERE d.ID_Art = a.ID_Art AND d.ID_Daten IN (SELECT ID_Daten FROM cte)")
 
 
-                    Case eDBMS.SQLServerODBC
+                    Case eDBMS.eSQLServer
                         ' The inner join leaves records without a species row untouched. ID_Art
                         ' below 9999991 restricts this step to regular species.
                         _strSQL.Append("UPDATE TOP (10000) d SET d.Erfassungsname = RTRIM(LTRIM(ISNULL(a.Art_wissenschaftlich, '') + ' ' + ISNULL(a.Autor, ''))), d.Date_Changed=GETDATE() ")
@@ -1119,19 +1119,19 @@ Partial Public Class clsDataMaintenance
 
                 _strSQL.Clear()
                 Select Case DataBase.DBMS
-                    Case eDBMS.OracleODBC
+                    Case eDBMS.eOracle
                         _strSQL.Append("UPDATE tblDaten d SET (d.Erfassungsname, d.Date_Changed) = ")
                         ' IDs 9999991 to 9999997 take their name from the ID_UF=3 detail instead
                         ' of tblArten.
                         _strSQL.Append("(SELECT TRIM(NVL(a.Wert, ' ')), SYSDATE FROM tblDetails a WHERE a.GUID_Daten = d.GUID_Daten AND a.ID_UF=3) ")
                         _strSQL.Append("WHERE NVL(d.Erfassungsname, ' ') = ' ' AND d.ID_Art BETWEEN 9999991 AND 9999997 AND NOT d.GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0) AND ROWNUM <= 10001")
 
-                    Case eDBMS.PostGreSQLODBC
+                    Case eDBMS.ePostGreSQL
                         _strSQL.Append("WITH cte AS (SELECT d.ID_Daten FROM tblDaten d JOIN tblDetails a ON d.GUID_Daten = a.GUID_Daten AND a.ID_UF=3 WHERE COALESCE(Erfassungsname,'')='' AND d.ID_Art BETWEEN 9999991 AND 9999997 AND NOT d.GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0) LIMIT 10000)")
                         _strSQL.Append("UPDATE tblDaten d ")
                         _strSQL.Append("SET Erfassungsname = TRIM(BOTH FROM (COALESCE(a.Wert, ''))), Date_Changed = NOW() ")
                         _strSQL.Append("FROM tblDetails a WHERE d.GUID_Daten = a.GUID_Daten AND a.ID_UF=3 AND d.ID_Daten IN (SELECT ID_Daten FROM cte)")
-                    Case eDBMS.SQLServerODBC
+                    Case eDBMS.eSQLServer
                         _strSQL.Append("UPDATE TOP (10000) d SET d.Erfassungsname = RTRIM(LTRIM(ISNULL(a.Wert, ''))), d.Date_Changed=GETDATE() ")
                         _strSQL.Append("FROM tblDaten AS d INNER JOIN tblDetails AS a ON d.GUID_Daten = a.GUID_Daten AND a.ID_UF=3 ")
                         _strSQL.Append("WHERE ISNULL(d.Erfassungsname,'')='' AND d.ID_Art BETWEEN 9999991 AND 9999997 AND NOT d.GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)")
@@ -1168,7 +1168,7 @@ Partial Public Class clsDataMaintenance
                         ' Only SQL Server ODBC, PostgreSQL and Oracle have a branch. On other DBMS
                         ' values the detail rows are left as they are.
                         Select Case DataBase.DBMS
-                            Case eDBMS.SQLServerODBC
+                            Case eDBMS.eSQLServer
                                 Do
                                     ' The same batch pattern moves the review text: the value is
                                     ' written to Geprueft_Info first, and then the detail rows are
@@ -1178,12 +1178,12 @@ Partial Public Class clsDataMaintenance
                                     If DataBase.Execute("UPDATE tblDaten SET Geprueft_Info='" & strValue.Replace("'", "''") & "' WHERE GUID_Daten IN (SELECT TOP 500 GUID_Daten FROM tblDetails WHERE ID_UF=6 AND Wert='" & strValue.Replace("'", "''") & "' ORDER BY GUID_Daten)") = 0 Then Exit Do
                                     DataBase.Execute("DELETE FROM tblDetails WHERE ID_UF=6 AND GUID_Daten IN (SELECT TOP 500 GUID_Daten FROM tblDetails WHERE ID_UF=6 AND Wert='" & strValue.Replace("'", "''") & "' ORDER BY GUID_Daten)")
                                 Loop
-                            Case eDBMS.PostGreSQLODBC
+                            Case eDBMS.ePostGreSQL
                                 Do
                                     If DataBase.Execute("UPDATE tblDaten SET Geprueft_Info='" & strValue.Replace("'", "''") & "' WHERE GUID_Daten IN (SELECT GUID_Daten FROM tblDetails WHERE ID_UF=6 AND UPPER(Wert)=UPPER('" & strValue.Replace("'", "''") & "') ORDER BY GUID_Daten LIMIT 500)") = 0 Then Exit Do
                                     DataBase.Execute("DELETE FROM tblDetails WHERE ID_UF=6 AND GUID_Daten IN (SELECT GUID_Daten FROM tblDetails WHERE ID_UF=6 AND UPPER(Wert)=UPPER('" & strValue.Replace("'", "''") & "') ORDER BY GUID_Daten LIMIT 500)")
                                 Loop
-                            Case eDBMS.OracleODBC
+                            Case eDBMS.eOracle
                                 Do
                                     If DataBase.Execute("UPDATE tblDaten SET Geprueft_Info='" & strValue.Replace("'", "''") & "' WHERE GUID_Daten IN (SELECT GUID_Daten FROM (SELECT GUID_Daten FROM tblDetails WHERE ID_UF=6 AND UPPER(Wert)=UPPER('" & strValue.Replace("'", "''") & "') ORDER BY GUID_Daten) A WHERE ROWNUM < 500)") = 0 Then Exit Do
                                     DataBase.Execute("DELETE FROM tblDetails WHERE ID_UF=6 AND GUID_Daten IN (SELECT GUID_Daten FROM (SELECT GUID_Daten FROM tblDetails WHERE ID_UF=6 AND UPPER(Wert)=UPPER('" & strValue.Replace("'", "''") & "') ORDER BY GUID_Daten) A WHERE ROWNUM < 500)")
@@ -1211,7 +1211,7 @@ Partial Public Class clsDataMaintenance
                         'Leeres SQL-Statement wird übersprungen
                     Else
                         Select Case DataBase.DBMS
-                            Case eDBMS.SQLServerODBC
+                            Case eDBMS.eSQLServer
                                 Do
                                     ' The date is written through FormatDate for the connection,
                                     ' but the detail row is still matched by its original text.
@@ -1220,12 +1220,12 @@ Partial Public Class clsDataMaintenance
                                     If DataBase.Execute("UPDATE tblDaten SET Datum_GeprueftAm=" & clsGlobalFunctions.FormatDate(CDate(strValue.Trim), DataBase.OLEDBConnection) & " WHERE GUID_Daten IN (SELECT TOP 500 GUID_Daten FROM tblDetails WHERE ID_UF=110 AND Wert='" & strValue.Replace("'", "''") & "' ORDER BY GUID_Daten)") = 0 Then Exit Do
                                     DataBase.Execute("DELETE FROM tblDetails WHERE ID_UF=110 AND GUID_Daten IN (SELECT TOP 500 GUID_Daten FROM tblDetails WHERE ID_UF=110 AND Wert='" & strValue.Replace("'", "''") & "' ORDER BY GUID_Daten)")
                                 Loop
-                            Case eDBMS.PostGreSQLODBC
+                            Case eDBMS.ePostGreSQL
                                 Do
                                     If DataBase.Execute("UPDATE tblDaten SET Datum_GeprueftAm=" & clsGlobalFunctions.FormatDate(CDate(strValue.Trim), DataBase.OLEDBConnection) & " WHERE GUID_Daten IN (SELECT GUID_Daten FROM tblDetails WHERE ID_UF=110 AND UPPER(Wert)=UPPER('" & strValue.Replace("'", "''") & "') ORDER BY GUID_Daten LIMIT 500)") = 0 Then Exit Do
                                     DataBase.Execute("DELETE FROM tblDetails WHERE ID_UF=110 AND GUID_Daten IN (SELECT GUID_Daten FROM tblDetails WHERE ID_UF=110 AND UPPER(Wert)=UPPER('" & strValue.Replace("'", "''") & "') ORDER BY GUID_Daten LIMIT 500)")
                                 Loop
-                            Case eDBMS.OracleODBC
+                            Case eDBMS.eOracle
                                 Do
                                     If DataBase.Execute("UPDATE tblDaten SET Datum_GeprueftAm=" & clsGlobalFunctions.FormatDate(CDate(strValue.Trim), DataBase.OLEDBConnection) & " WHERE GUID_Daten IN (SELECT GUID_Daten FROM (SELECT GUID_Daten FROM tblDetails WHERE ID_UF=110 AND UPPER(Wert)=UPPER('" & strValue.Replace("'", "''") & "') ORDER BY GUID_Daten) A WHERE ROWNUM < 500)") = 0 Then Exit Do
                                     DataBase.Execute("DELETE FROM tblDetails WHERE ID_UF=110 AND GUID_Daten IN (SELECT GUID_Daten FROM (SELECT GUID_Daten FROM tblDetails WHERE ID_UF=110 AND UPPER(Wert)=UPPER('" & strValue.Replace("'", "''") & "') ORDER BY GUID_Daten) A WHERE ROWNUM < 500)")
@@ -1311,7 +1311,7 @@ Partial Public Class clsDataMaintenance
             ' runs after the Durchgang and Erfassungsname steps, so rows that just received a
             ' non-zero Durchgang survive. A row given Durchgang 0 is deleted here.
             Select Case DataBase.DBMS
-                Case eDBMS.OracleODBC
+                Case eDBMS.eOracle
                     _strSQL.Append("Geburt IS NULL AND ID_UnklareMeldung=0 AND ID_Geschlecht=0 AND Flag_Publiziert=0 AND Flag_Benachrichtigt=0 AND Tagesdifferenz=0 ")
                     _strSQL.Append("AND Flugstrecke=0 AND wwTagesdifferenz=0 AND wwFlugstrecke=0 AND ID_Koerperseite=0 AND ID_Verletzung=0 AND ID_AktuellerZustand=0 ")
                     _strSQL.Append("AND ID_Biotop=0 AND GUID_Daten_Copy IS NULL AND GUID_Daten_Original IS NULL AND DatumWiedervorlage IS NULL AND ID_Bearbeitungsstatus=0 ")
@@ -1325,7 +1325,7 @@ Partial Public Class clsDataMaintenance
                     If _App.NetObjects.Access.ExistField(Me.DataBase.OLEDBConnection, "tblDatenZusatz", "Erfassungsname", Me.DataBase.OLEDBTransaction) Then
                         _strSQL.Append("AND NVL(Erfassungsname,' ')=' ' ")
                     End If
-                Case eDBMS.PostGreSQLODBC
+                Case eDBMS.ePostGreSQL
                     _strSQL.Append("Geburt IS NULL AND ID_UnklareMeldung=0 AND ID_Geschlecht=0 AND Flag_Publiziert=0 AND Flag_Benachrichtigt=0 AND Tagesdifferenz=0 ")
                     _strSQL.Append("AND Flugstrecke=0 AND wwTagesdifferenz=0 AND wwFlugstrecke=0 AND ID_Koerperseite=0 AND ID_Verletzung=0 AND ID_AktuellerZustand=0 ")
                     _strSQL.Append("AND ID_Biotop=0 AND GUID_Daten_Copy IS NULL AND GUID_Daten_Original IS NULL AND DatumWiedervorlage IS NULL AND ID_Bearbeitungsstatus=0 ")
@@ -1337,7 +1337,7 @@ Partial Public Class clsDataMaintenance
                     If _App.NetObjects.Access.ExistField(Me.DataBase.OLEDBConnection, "tblDatenZusatz", "Erfassungsname", Me.DataBase.OLEDBTransaction) Then
                         _strSQL.Append("AND COALESCE(Erfassungsname,'')='' ")
                     End If
-                Case eDBMS.SQLServerODBC
+                Case eDBMS.eSQLServer
                     _strSQL.Append("Geburt IS NULL AND ID_UnklareMeldung=0 AND ID_Geschlecht=0 AND Flag_Publiziert=0 AND Flag_Benachrichtigt=0 AND Tagesdifferenz=0 ")
                     _strSQL.Append("AND Flugstrecke=0 AND wwTagesdifferenz=0 AND wwFlugstrecke=0 AND ID_Koerperseite=0 AND ID_Verletzung=0 AND ID_AktuellerZustand=0 ")
                     _strSQL.Append("AND ID_Biotop=0 AND GUID_Daten_Copy IS NULL AND GUID_Daten_Original IS NULL AND DatumWiedervorlage IS NULL AND ID_Bearbeitungsstatus=0 ")
@@ -1381,22 +1381,22 @@ Partial Public Class clsDataMaintenance
             '============================================================================
             _strSQL.Clear()
             Select Case DataBase.DBMS
-                Case eDBMS.OracleODBC
+                Case eDBMS.eOracle
                     ' Wert_Long and Wert_Double count as empty when they are NULL or -1; a stored
                     ' 0 keeps the row. The Case Else branch treats only NULL as empty for those
                     ' two columns.
                     _strSQL.Append("NVL(Bewertung,0)=0 AND NVL(Bewertung_Gutachterlich,0)=0 AND NVL(Wert_Long,-1)=-1 AND ")
                     _strSQL.Append("NVL(Wert_Double,-1)=-1 AND NVL(Wert_String,' ')=' ' AND NVL(Gutachterlich_Begruendung,' ')=' ' AND (Wert IS NULL OR Wert='')")
-                Case eDBMS.PostGreSQLODBC
+                Case eDBMS.ePostGreSQL
                     _strSQL.Append("COALESCE(Bewertung,0)=0 AND COALESCE(Bewertung_Gutachterlich,0)=0 AND COALESCE(Wert_Long,-1)=-1 AND ")
                     _strSQL.Append("COALESCE(Wert_Double,-1)=-1 AND COALESCE(Wert_String,'')='' AND COALESCE(Gutachterlich_Begruendung,'')='' AND (Wert IS NULL OR Wert='')")
-                Case eDBMS.SQLServerODBC
+                Case eDBMS.eSQLServer
                     _strSQL.Append("ISNULL(Bewertung,0)=0 AND ISNULL(Bewertung_Gutachterlich,0)=0 AND ISNULL(Wert_Long,-1)=-1 AND ")
                     ' The ODBC branch casts Wert to varchar(max) before comparing, while the
                     ' Native Client branch compares it directly. Both must be kept in mind if the
                     ' column type changes.
                     _strSQL.Append("ISNULL(Wert_Double,-1)=-1 AND ISNULL(Wert_String,'')='' AND ISNULL(Gutachterlich_Begruendung,'')='' AND ISNULL(CAST(Wert AS varchar(max)),'')=''")
-                Case eDBMS.SQLServerNativeClient11
+                Case eDBMS.eSQLServer
                     _strSQL.Append("ISNULL(Bewertung,0)=0 AND ISNULL(Bewertung_Gutachterlich,0)=0 AND ISNULL(Wert_Long,-1)=-1 AND ")
                     _strSQL.Append("ISNULL(Wert_Double,-1)=-1 AND ISNULL(Wert_String,'')='' AND ISNULL(Gutachterlich_Begruendung,'')='' AND ISNULL(Wert,'')=''")
                 Case Else
@@ -1420,16 +1420,16 @@ Partial Public Class clsDataMaintenance
             '============================================================================
             _strSQL.Clear()
             Select Case DataBase.DBMS
-                Case eDBMS.OracleODBC
+                Case eDBMS.eOracle
                     _strSQL.Append("NVL(Bewertung,0)=0 AND NVL(Bewertung_Gutachterlich,0)=0 AND NVL(Wert_Long,-1)=-1 AND ")
                     ' These are the same emptiness rules as for tblFFHBewertung. In addition, a
                     ' rating that still has rows in tblFFHLRTBewertungArten is kept. There is no
                     ' PostgreSQL branch, so PostgreSQL uses the plain NULL tests of Case Else.
                     _strSQL.Append("NVL(Wert_Double,-1)=-1 AND NVL(Wert_String,' ')=' ' AND NVL(Gutachterlich_Begruendung,' ')=' ' AND (Wert IS NULL OR Wert='') AND NOT GUID_Bewertung IN (SELECT GUID_Bewertung FROM tblFFHLRTBewertungArten)")
-                Case eDBMS.SQLServerODBC
+                Case eDBMS.eSQLServer
                     _strSQL.Append("ISNULL(Bewertung,0)=0 AND ISNULL(Bewertung_Gutachterlich,0)=0 AND ISNULL(Wert_Long,-1)=-1 AND ")
                     _strSQL.Append("ISNULL(Wert_Double,-1)=-1 AND ISNULL(Wert_String,'')='' AND ISNULL(Gutachterlich_Begruendung,'')='' AND ISNULL(CAST(Wert AS varchar(max)),'')='' AND NOT GUID_Bewertung IN (SELECT GUID_Bewertung FROM tblFFHLRTBewertungArten)")
-                Case eDBMS.SQLServerNativeClient11
+                Case eDBMS.eSQLServer
                     _strSQL.Append("ISNULL(Bewertung,0)=0 AND ISNULL(Bewertung_Gutachterlich,0)=0 AND ISNULL(Wert_Long,-1)=-1 AND ")
                     _strSQL.Append("ISNULL(Wert_Double,-1)=-1 AND ISNULL(Wert_String,'')='' AND ISNULL(Gutachterlich_Begruendung,'')='' AND ISNULL(Wert,'')='' AND NOT GUID_Bewertung IN (SELECT GUID_Bewertung FROM tblFFHLRTBewertungArten)")
                 Case Else
@@ -1459,7 +1459,7 @@ Partial Public Class clsDataMaintenance
 
                 'Kontrolliere alle doppelten Aktenzeichen
                 Select Case DataBase.DBMS
-                    Case eDBMS.OracleODBC
+                    Case eDBMS.eOracle
                         rsData = _App.NetObjects.Access.GetDataSet(DataBase.OLEDBConnection, "SELECT A.Aktenzeichen, A.Anzahl FROM (SELECT MIN(Aktenzeichen) AS Aktenzeichen, COUNT(Aktenzeichen) AS Anzahl FROM tblDatenZusatz WHERE NOT Aktenzeichen IS NULL GROUP BY Aktenzeichen) A WHERE A.Anzahl > 1",
                                             DataBase.CommandTimeOut, False, Me.DataBase.OLEDBTransaction, False, 0)
                     Case Else
@@ -1479,7 +1479,7 @@ Partial Public Class clsDataMaintenance
                         intAktenzeichenCount = 0
 
                         Select Case DataBase.DBMS
-                            Case eDBMS.OracleODBC, eDBMS.PostGreSQLODBC
+                            Case eDBMS.eOracle, eDBMS.ePostGreSQL
                                 rsData2 = _App.NetObjects.Access.GetDataSet(DataBase.OLEDBConnection, "SELECT tblDatenZusatz.GUID_Daten AS GUID_Daten FROM tblDatenZusatz INNER JOIN tblDaten ON tblDatenZusatz.GUID_Daten = tblDaten.GUID_Daten WHERE UPPER(Aktenzeichen)=UPPER('" & strAktenzeichen.Replace("'", "''") & "') ORDER BY Datum",
                                                     DataBase.CommandTimeOut, False, Me.DataBase.OLEDBTransaction, False, 0)
                             Case Else
@@ -1551,7 +1551,7 @@ Partial Public Class clsDataMaintenance
 
                 'Kontrolliere alle Monitoring-Daten
                 Select Case DataBase.DBMS
-                    Case eDBMS.OracleODBC
+                    Case eDBMS.eOracle
                         rsData = _App.NetObjects.Access.GetDataSet(DataBase.OLEDBConnection, "SELECT GUID_MonitoringDaten AS GUID_MonitoringDaten, Wert AS Wert FROM tblMonitoringDaten INNER JOIN tblMonitoringParameter ON tblMonitoringDaten.ID_Parameter = tblMonitoringParameter.ID_Parameter WHERE ID_Datentyp=4 AND Wert <> '' AND (Wert_Long IS NULL OR Wert_Long=0)",
                                             DataBase.CommandTimeOut, False, Me.DataBase.OLEDBTransaction, False, 0)
                     Case Else

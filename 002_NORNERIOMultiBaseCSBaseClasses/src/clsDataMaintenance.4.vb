@@ -19,7 +19,7 @@ Partial Public Class clsDataMaintenance
 
         ' Access, and any DBMS not listed, gets none of the join-based orphan rules in this block.
         Select Case DataBase.DBMS
-            Case Enums.eDBMS.SQLOLEDB, Enums.eDBMS.SQLServer, Enums.eDBMS.MySQL
+            Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServer, Enums.eDBMS.eMySQL
                 ' A detail row is removed only when its GUID_Daten is found in neither tblDaten
                 ' nor tblTrash, so details of a record that sits in tblTrash are kept. The same
                 ' rule is repeated for each detail table that follows.
@@ -85,15 +85,15 @@ Partial Public Class clsDataMaintenance
         ' The three branches differ only in how an empty Sonderkennzeichen is tested. Access gets
         ' no tblRingnummerAlias rule.
         Select Case DataBase.DBMS
-            Case Enums.eDBMS.SQLOLEDB
+            Case Enums.eDBMS.eSQLServer
                 _DeleteRows.Add(New udtDeleteRows With {.TableName = "tblRingnummerAlias",
                                 .WhereClause = "ID_AliasTyp = 523 and ID_ArtSonderkennzeichen=0 AND ID_InhaltSonderkennzeichen=0 AND Sonderkennzeichen=''"
                                 })
-            Case Enums.eDBMS.SQLServer
+            Case Enums.eDBMS.eSQLServer
                 _DeleteRows.Add(New udtDeleteRows With {.TableName = "tblRingnummerAlias",
                                 .WhereClause = "ID_AliasTyp = 523 and ID_ArtSonderkennzeichen=0 AND ID_InhaltSonderkennzeichen=0 AND Sonderkennzeichen IS NULL"
                                 })
-            Case Enums.eDBMS.MySQL
+            Case Enums.eDBMS.eMySQL
                 _DeleteRows.Add(New udtDeleteRows With {.TableName = "tblRingnummerAlias",
                                 .WhereClause = "ID_AliasTyp = 523 and ID_ArtSonderkennzeichen=0 AND ID_InhaltSonderkennzeichen=0 AND Sonderkennzeichen IS NULL"
                                 })
@@ -102,7 +102,7 @@ Partial Public Class clsDataMaintenance
         ' Only rows with an ID_KBS or ID_KBSLRT above 0 are checked, so rows holding 0 are kept
         ' even though no parent row matches.
         Select Case DataBase.DBMS
-            Case Enums.eDBMS.SQLOLEDB, Enums.eDBMS.SQLServer, Enums.eDBMS.MySQL
+            Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServer, Enums.eDBMS.eMySQL
                 _DeleteRows.Add(New udtDeleteRows With {
                                 .TableName = "tblFFHBewertung",
                                  .WhereClause = "ID_KBS > 0 AND ID_KBS NOT IN (SELECT ID_KBS FROM tblFFHKBS)"
@@ -170,7 +170,7 @@ Partial Public Class clsDataMaintenance
         If _App.NetObjects.Access.ExistField(DataBase.OLEDBConnection, "tblUserSQL", "ID_User", DataBase.OLEDBTransaction) = True Then
             Dim myUserAdmin As Integer
             Select Case DataBase.DBMS
-                Case Enums.eDBMS.SQLServer, Enums.eDBMS.MySQL
+                Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eMySQL
                     ' On SQL Server and MySQL the login is compared with UPPER on both sides, so
                     ' case is ignored whatever the collation; other DBMS compare the login
                     ' exactly.
@@ -188,7 +188,7 @@ Partial Public Class clsDataMaintenance
         ' The placeholder has no wildcards, so LIKE acts as an equality test. On SQL Server and
         ' MySQL, UPPER on both sides makes the match ignore case.
         Select Case DataBase.DBMS
-            Case Enums.eDBMS.Access
+            Case Enums.eDBMS.eAccess
                 ' Now is formatted for the current connection when the list is built, so
                 ' Date_Changed holds the build time, not the moment a statement runs.
                 _SQLs.Add("UPDATE tblDaten SET Region='',Date_Changed=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection, True) & " WHERE Region LIKE '- keine Auswahl -'")
@@ -197,7 +197,7 @@ Partial Public Class clsDataMaintenance
                 _SQLs.Add("UPDATE tblTrash SET Quelle='',Date_Changed=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection, True) & " WHERE Quelle LIKE '- keine Auswahl -'")
                 _SQLs.Add("UPDATE tblGeometrie SET Region='',Date_Changed=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection, True) & " WHERE Region LIKE '- keine Auswahl -'")
                 _SQLs.Add("UPDATE tblGeometrie SET Gewaesser='',Date_Changed=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection, True) & " WHERE Gewaesser LIKE '- keine Auswahl -'")
-            Case Enums.eDBMS.SQLOLEDB
+            Case Enums.eDBMS.eSQLServer
                 _SQLs.Add("UPDATE tblDaten SET Region='',Date_Changed=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection, True) & " WHERE Region LIKE '- keine Auswahl -'")
                 _SQLs.Add("UPDATE tblTrash SET Region='',Date_Changed=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection, True) & " WHERE Region LIKE '- keine Auswahl -'")
                 _SQLs.Add("UPDATE tblDaten SET Quelle='',Date_Changed=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection, True) & " WHERE Quelle LIKE '- keine Auswahl -'")
@@ -214,7 +214,7 @@ Partial Public Class clsDataMaintenance
                 ' the category is copied only where it differs, and those rows also get a new
                 ' Date_Changed.
                 _SQLs.Add("UPDATE tblDaten SET tblDaten.Date_Changed=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection, True) & ",tblDaten.ID_Kategorie = tblArten.ID_Kategorie FROM tblDaten INNER JOIN tblArten ON tblDaten.ID_Art = tblArten.ID_Art WHERE tblDaten.ID_Kategorie <> tblArten.ID_Kategorie")
-            Case Enums.eDBMS.SQLServer
+            Case Enums.eDBMS.eSQLServer
                 _SQLs.Add("UPDATE tblDaten SET Region='',Date_Changed=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection, True) & " WHERE UPPER(Region) LIKE UPPER('- keine Auswahl -')")
                 _SQLs.Add("UPDATE tblTrash SET Region='',Date_Changed=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection, True) & " WHERE UPPER(Region) LIKE UPPER('- keine Auswahl -')")
                 _SQLs.Add("UPDATE tblDaten SET Quelle='',Date_Changed=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection, True) & " WHERE UPPER(Quelle) LIKE UPPER('- keine Auswahl -')")
@@ -228,7 +228,7 @@ Partial Public Class clsDataMaintenance
                 ' Where no tblArten row matches, the subquery yields NULL, the <> comparison is
                 ' unknown, and the row is left unchanged.
                 _SQLs.Add("UPDATE tblDaten d SET d.Date_Changed=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection, True) & ",d.ID_Kategorie = (SELECT a.ID_Kategorie FROM tblArten a WHERE a.ID_Art = d.ID_Art) WHERE d.ID_Kategorie <> (SELECT a.ID_Kategorie FROM tblArten a WHERE a.ID_Art = d.ID_Art)")
-            Case Enums.eDBMS.MySQL
+            Case Enums.eDBMS.eMySQL
                 _SQLs.Add("UPDATE tblDaten SET Region='',Date_Changed=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection, True) & " WHERE UPPER(Region) LIKE UPPER('- keine Auswahl -')")
                 _SQLs.Add("UPDATE tblTrash SET Region='',Date_Changed=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection, True) & " WHERE UPPER(Region) LIKE UPPER('- keine Auswahl -')")
                 _SQLs.Add("UPDATE tblDaten SET Quelle='',Date_Changed=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection, True) & " WHERE UPPER(Quelle) LIKE UPPER('- keine Auswahl -')")

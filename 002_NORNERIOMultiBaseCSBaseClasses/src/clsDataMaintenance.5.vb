@@ -1,15 +1,5 @@
 Partial Public Class clsDataMaintenance
 
-    ''' <summary>
-    ''' Display name for each work item, looked up by its enum value. AddData fills this dictionary
-    ''' but does not create it, so it must already exist when AddData runs.
-    ''' </summary>
-    Private _WorkItemsNames As Generic.Dictionary(Of eWorkItems, String)
-    ''' <summary>
-    ''' Long description for each work item, keyed the same way as the names. Entries may contain CR
-    ''' LF line breaks that split the text into separate lines.
-    ''' </summary>
-    Private _WorkItemsDescriptions As Generic.Dictionary(Of eWorkItems, String)
 
     ''' <summary>
     ''' Sollen die alten Beschreibungen für Workitems bereinigt werden

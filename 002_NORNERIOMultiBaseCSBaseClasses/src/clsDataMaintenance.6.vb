@@ -13,7 +13,6 @@ Partial Public Class clsDataMaintenance
 #Region " Variables definitions and allocations"
     'app. wide variables
     Private _IsShowProgress As Boolean = False
-    Private WithEvents Progress As frmProgress = Nothing
     Private _IsShowResult As Boolean = True
     Private _IsDoAllWorkItems As Boolean = True
     Private _WhereClause_BirdBase As String = ""

@@ -46,7 +46,7 @@ Partial Public Class clsDataMaintenance
             SB.Clear()
             For indexField As Integer = 0 To Fields.Count - 1
                 Select Case DataBase.DBMS()
-                    Case eDBMS.Oracle
+                    Case eDBMS.eOracle
                         'uppercase
                         If Fields(indexField).DataType.FullName.Trim().ToLower() = "System.Guid".ToLower() Then
                             If SB.Length > 0 Then SB.Append(" OR ")
@@ -99,7 +99,7 @@ Partial Public Class clsDataMaintenance
             FieldNames = _App.NetObjects.Access.GetAllFieldNames(DataBase.OLEDBConnection, Table.TableName, DataBase.OLEDBTransaction)
             For indexField As Integer = 0 To Fields.Count - 1
                 Select Case _App.NetObjects.Access.DBMS(DataBase.OLEDBConnection)
-                    Case eDBMS.Oracle
+                    Case eDBMS.eOracle
                         'uppercase uuid-values...
                         If Fields(indexField).DataType.FullName.Trim().ToUpper() = "System.Guid".ToUpper() Then
                             _LastDebugInfo = "DoWork_DefaultValues: UpdateFieldValues (" & Table.TableName & ")"
@@ -194,7 +194,7 @@ Partial Public Class clsDataMaintenance
             If Tables(TIndex).HasFlagVisible = True Then
                 'Attribute...
                 Select Case DataBase.DBMS
-                    Case eDBMS.OracleSpacial, eDBMS.Oracle
+                    Case eDBMS.eOracle, eDBMS.eOracle
                         ' Rows with 0 or NULL get the true value as FormatBoolean formats it for
                         ' this connection. Oracle goes through UpdateFieldValue, every other DBMS
                         ' through one plain UPDATE.

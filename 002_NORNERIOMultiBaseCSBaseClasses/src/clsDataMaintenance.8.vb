@@ -51,7 +51,7 @@ Partial Public Class clsDataMaintenance
             RaiseEvent LogAction("DoWork_Ortsinformationen: Start")
 
             Select Case DataBase.DBMS
-                Case eDBMS.SQLServer
+                Case eDBMS.eSQLServer
                     ' The outer query returns tblGeometrie rows, not the differing records.
                     ' Each location therefore comes back once, however many of its records
                     ' differ. The values handed on are always the central ones.
@@ -78,7 +78,7 @@ Partial Public Class clsDataMaintenance
                     ' with an entry in tblLockStatus for ID_Entity=1 with ID_Locktype>0.
                     strSQL.Append("AND tblDaten.Flag_Basisort=0 AND NOT tblDaten.GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0))")
 
-                Case eDBMS.Oracle9i
+                Case eDBMS.eOracle
                     strSQL.Append("SELECT GUID_Ort AS GUID_Ort, Ortsbezeichnung AS Ortsbezeichnung, MTB AS MTB, MTBQ AS MTBQ, Raster AS Raster, LAEACellCode AS LAEACellCode, LAEA1CellCode AS LAEA1CellCode, LAEARaster AS LAEARaster, Region AS Region, Biotop AS Biotop, Hoehe AS Hoehe, ID_Toleranz As ID_Toleranz, xWGS84 AS xWGS84, yWGS84 AS yWGS84 FROM tblGeometrie WHERE GUID_Ort IN (")
                     strSQL.Append("SELECT DISTINCT(tblDaten.GUID_Ort) AS GUID_Ort FROM tblDaten INNER JOIN tblGeometrie ON tblDaten.GUID_Ort=tblGeometrie.GUID_Ort WHERE (")
                     For Each strItem In cFelder
@@ -93,7 +93,7 @@ Partial Public Class clsDataMaintenance
                     strSQL.Append("(NOT ROUND(tblDaten.yWGS84,5) = ROUND(tblGeometrie.yWGS84,5))) ")
                     strSQL.Append("AND tblDaten.Flag_Basisort=0 AND NOT tblDaten.GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0))")
 
-                Case eDBMS.PostgreSQL 'Postgres
+                Case eDBMS.ePostGreSQL 'Postgres
                     strSQL.Append("SELECT GUID_Ort AS GUID_Ort, Ortsbezeichnung AS Ortsbezeichnung, MTB AS MTB, MTBQ AS MTBQ, Raster AS Raster, LAEACellCode AS LAEACellCode, LAEA1CellCode AS LAEA1CellCode, LAEARaster AS LAEARaster, Region AS Region, Biotop AS Biotop, Hoehe AS Hoehe, ID_Toleranz As ID_Toleranz, xWGS84 AS xWGS84, yWGS84 AS yWGS84 FROM tblGeometrie WHERE GUID_Ort IN (")
                     strSQL.Append("SELECT DISTINCT(tblDaten.GUID_Ort) AS GUID_Ort FROM tblDaten INNER JOIN tblGeometrie ON tblDaten.GUID_Ort=tblGeometrie.GUID_Ort WHERE (")
                     For Each strItem In cFelder
@@ -180,7 +180,7 @@ Partial Public Class clsDataMaintenance
             ' Same rules for archived records in tblTrash. The lock check also matches
             ' tblTrash.GUID_Daten against tblLockStatus with ID_Entity=1.
             Select Case DataBase.DBMS
-                Case eDBMS.SQLServer
+                Case eDBMS.eSQLServer
                     strSQL.Append("SELECT GUID_Ort AS GUID_Ort, Ortsbezeichnung AS Ortsbezeichnung, MTB AS MTB, MTBQ AS MTBQ, Raster AS Raster, LAEACellCode AS LAEACellCode, LAEA1CellCode AS LAEA1CellCode, LAEARaster AS LAEARaster, Region AS Region, Biotop AS Biotop, Hoehe AS Hoehe, ID_Toleranz As ID_Toleranz, xWGS84 AS xWGS84, yWGS84 AS yWGS84 FROM tblGeometrie WHERE GUID_Ort IN (")
                     strSQL.Append("SELECT DISTINCT(tblTrash.GUID_Ort) AS GUID_Ort FROM tblTrash INNER JOIN tblGeometrie ON tblTrash.GUID_Ort=tblGeometrie.GUID_Ort WHERE (")
                     For Each strItem In cFelder
@@ -193,7 +193,7 @@ Partial Public Class clsDataMaintenance
                     strSQL.Append("(NOT ROUND(tblTrash.yWGS84,5) = ROUND(tblGeometrie.yWGS84,5))) ")
                     strSQL.Append("AND tblTrash.Flag_Basisort=0 AND NOT tblTrash.GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0))")
 
-                Case eDBMS.Oracle9i
+                Case eDBMS.eOracle
                     strSQL.Append("SELECT GUID_Ort AS GUID_Ort, Ortsbezeichnung AS Ortsbezeichnung, MTB AS MTB, MTBQ AS MTBQ, Raster AS Raster, LAEACellCode AS LAEACellCode, LAEA1CellCode AS LAEA1CellCode, LAEARaster AS LAEARaster, Region AS Region, Biotop AS Biotop, Hoehe AS Hoehe, ID_Toleranz As ID_Toleranz, xWGS84 AS xWGS84, yWGS84 AS yWGS84 FROM tblGeometrie WHERE GUID_Ort IN (")
                     strSQL.Append("SELECT DISTINCT(tblTrash.GUID_Ort) AS GUID_Ort FROM tblTrash INNER JOIN tblGeometrie ON tblTrash.GUID_Ort=tblGeometrie.GUID_Ort WHERE (")
                     For Each strItem In cFelder
@@ -206,7 +206,7 @@ Partial Public Class clsDataMaintenance
                     strSQL.Append("(NOT ROUND(tblTrash.yWGS84,5) = ROUND(tblGeometrie.yWGS84,5))) ")
                     strSQL.Append("AND tblTrash.Flag_Basisort=0 AND NOT tblTrash.GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0))")
 
-                Case eDBMS.PostgreSQL
+                Case eDBMS.ePostGreSQL
                     strSQL.Append("SELECT GUID_Ort AS GUID_Ort, Ortsbezeichnung AS Ortsbezeichnung, MTB AS MTB, MTBQ AS MTBQ, Raster AS Raster, LAEACellCode AS LAEACellCode, LAEA1CellCode AS LAEA1CellCode, LAEARaster AS LAEARaster, Region AS Region, Biotop AS Biotop, Hoehe AS Hoehe, ID_Toleranz As ID_Toleranz, xWGS84 AS xWGS84, yWGS84 AS yWGS84 FROM tblGeometrie WHERE GUID_Ort IN (")
                     strSQL.Append("SELECT DISTINCT(tblTrash.GUID_Ort) AS GUID_Ort FROM tblTrash INNER JOIN tblGeometrie ON tblTrash.GUID_Ort=tblGeometrie.GUID_Ort WHERE (")
                     For Each strItem In cFelder

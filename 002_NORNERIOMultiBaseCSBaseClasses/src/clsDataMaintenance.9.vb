@@ -118,7 +118,7 @@ Partial Public Class clsDataMaintenance
 
             Select Case DataBase.DBMS
 
-                Case eDBMS.DBMS_Oracle, eDBMS.DBMS_PostgreSQL
+                Case eDBMS.eOracle, eDBMS.ePostGreSQL
 
                     ' UF3
                     strSQL.Clear()
@@ -184,17 +184,17 @@ Partial Public Class clsDataMaintenance
             strCriteria.Clear()
             Select Case DataBase.DBMS
 
-                Case eDBMS.DBMS_Oracle
+                Case eDBMS.eOracle
 
                     ' Oracle treats '' as NULL, so NVL maps NULL to a space and the test
                     ' compares against a space.
                     strCriteria.Append("NVL(Erfassungsname,' ')=' ' AND ID_Art IN (SELECT ID_Art FROM tblArten) AND ID_Art < 10000001 AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)")
 
-                Case eDBMS.DBMS_PostgreSQL
+                Case eDBMS.ePostGreSQL
 
                     strCriteria.Append("COALESCE(Erfassungsname,'')='' AND ID_Art IN (SELECT ID_Art FROM tblArten) AND ID_Art < 10000001 AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)")
 
-                Case eDBMS.DBMS_MSSQL
+                Case eDBMS.eSQLServer
 
                     strCriteria.Append("ISNULL(Erfassungsname,'')='' AND ID_Art IN (SELECT ID_Art FROM tblArten) AND ID_Art < 10000001 AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)")
 
@@ -222,7 +222,7 @@ Partial Public Class clsDataMaintenance
             strSQL.Clear()
             Select Case DataBase.DBMS
 
-                Case eDBMS.DBMS_Oracle
+                Case eDBMS.eOracle
 
                     strSQL.Append("UPDATE tblDaten d SET (d.Erfassungsname, d.Date_Changed) = ")
                     ' Builds the name from the scientific name, a space and the author, then
@@ -234,7 +234,7 @@ Partial Public Class clsDataMaintenance
                     ' batch.
                     strSQL.Append("WHERE NVL(d.Erfassungsname, ' ') = ' ' AND d.ID_Art < 9999991 AND NOT d.GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0) AND ROWNUM <= 5000")
 
-                Case eDBMS.DBMS_PostgreSQL
+                Case eDBMS.ePostGreSQL
 
                     ' PostgreSQL UPDATE has no LIMIT, so the CTE picks up to 5000 ID_Daten and
                     ' the UPDATE is restricted to them.
@@ -243,7 +243,7 @@ Partial Public Class clsDataMaintenance
                     strSQL.Append("SET Erfassungsname = TRIM(BOTH FROM (COALESCE(a.Art_wissenschaftlich, '') || ' ' || COALESCE(a.Autor, ''))), Date_Changed = NOW() ")
                     strSQL.Append("FROM tblArten a WHERE d.ID_Art = a.ID_Art AND d.ID_Daten IN (SELECT ID_Daten FROM cte)")
 
-                Case eDBMS.DBMS_MSSQL
+                Case eDBMS.eSQLServer
 
                     ' Each call changes at most 5000 rows. The loop below repeats the
                     ' statement until one of its stop conditions holds.
@@ -251,7 +251,7 @@ Partial Public Class clsDataMaintenance
                     strSQL.Append("FROM tblDaten AS d INNER JOIN tblArten AS a ON d.ID_Art = a.ID_Art ")
                     strSQL.Append("WHERE ISNULL(d.Erfassungsname,'')='' AND d.ID_Art < 9999991 AND NOT d.GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)")
 
-                Case Else ' eDBMS.DBMS_Access, eDBMS.DBMS_JET4
+                Case Else ' eDBMS.eAccess, eDBMS.eAccess
 
                     strSQL.Append("UPDATE TOP (5000) d SET d.Erfassungsname = RTRIM(LTRIM(ISNULL(a.Art_wissenschaftlich, '') + ' ' + ISNULL(a.Autor, ''))), d.Date_Changed=GETDATE() ")
                     strSQL.Append("FROM tblDaten AS d INNER JOIN tblArten AS a ON d.ID_Art = a.ID_Art ")
@@ -305,26 +305,26 @@ Partial Public Class clsDataMaintenance
             strSQL.Clear()
             Select Case DataBase.DBMS
 
-                Case eDBMS.DBMS_Oracle
+                Case eDBMS.eOracle
 
                     strSQL.Append("UPDATE tblDaten d SET (d.Erfassungsname, d.Date_Changed) = ")
                     strSQL.Append("(SELECT TRIM(NVL(a.Wert, ' ')), SYSDATE FROM tblDetails a WHERE a.GUID_Daten = d.GUID_Daten AND a.ID_UF=3) ")
                     strSQL.Append("WHERE NVL(d.Erfassungsname, ' ') = ' ' AND d.ID_Art BETWEEN 9999991 AND 9999997 AND NOT d.GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0) AND ROWNUM <= 5000")
 
-                Case eDBMS.DBMS_PostgreSQL
+                Case eDBMS.ePostGreSQL
 
                     strSQL.Append("WITH cte AS (SELECT d.ID_Daten FROM tblDaten d JOIN tblDetails a ON d.GUID_Daten = a.GUID_Daten AND a.ID_UF=3 WHERE COALESCE(Erfassungsname,'')='' AND d.ID_Art BETWEEN 9999991 AND 9999997 AND NOT d.GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0) LIMIT 5000)")
                     strSQL.Append("UPDATE tblDaten d ")
                     strSQL.Append("SET Erfassungsname = TRIM(BOTH FROM (COALESCE(a.Wert, ''))), Date_Changed = NOW() ")
                     strSQL.Append("FROM tblDetails a WHERE d.GUID_Daten = a.GUID_Daten AND a.ID_UF=3 AND d.ID_Daten IN (SELECT ID_Daten FROM cte)")
 
-                Case eDBMS.DBMS_MSSQL
+                Case eDBMS.eSQLServer
 
                     strSQL.Append("UPDATE TOP (5000) d SET d.Erfassungsname = RTRIM(LTRIM(ISNULL(a.Wert, ''))), d.Date_Changed=GETDATE() ")
                     strSQL.Append("FROM tblDaten AS d INNER JOIN tblDetails AS a ON d.GUID_Daten = a.GUID_Daten AND a.ID_UF=3 ")
                     strSQL.Append("WHERE ISNULL(d.Erfassungsname,'')='' AND d.ID_Art BETWEEN 9999991 AND 9999997 AND NOT d.GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)")
 
-                Case Else ' eDBMS.DBMS_Access, eDBMS.DBMS_JET4
+                Case Else ' eDBMS.eAccess, eDBMS.eAccess
 
                     strSQL.Append("UPDATE TOP (5000) d SET d.Erfassungsname = RTRIM(LTRIM(ISNULL(a.Wert, ''))), d.Date_Changed=GETDATE() ")
                     strSQL.Append("FROM tblDaten AS d INNER JOIN tblDetails AS a ON d.GUID_Daten = a.GUID_Daten AND a.ID_UF=3 ")

@@ -272,7 +272,7 @@ Partial Public Class clsDataMaintenance
         _QuelleDurchgaenge.Clear()
 
         Select Case _App.NetObjects.Access.DBMS(DataBase.OLEDBConnection)
-            Case Enums.eDBMS.SQLServer
+            Case Enums.eDBMS.eSQLServer
                 mySQL.Append("SELECT DISTINCT(d.Quelle) AS Quelle FROM tblDaten AS d ")
                 mySQL.Append("LEFT OUTER JOIN tblDatenZusatz AS dz ON d.GUID_Daten = dz.GUID_Daten ")
                 ' TRY_CAST turns the text before the marker into an integer. It yields NULL
@@ -281,7 +281,7 @@ Partial Public Class clsDataMaintenance
                 ' a missing tblDatenZusatz row the same as Durchgang = 0.
                 mySQL.Append("WHERE TRY_CAST(LEFT(d.Quelle, CHARINDEX('<DURCHGANG>', d.Quelle) - 1) AS INT) <> 0 AND ISNULL(dz.Durchgang,0) = 0 AND d.Quelle LIKE '<DURCHGANGSQL>%'")
 
-            Case Enums.eDBMS.PostgreSQL
+            Case Enums.eDBMS.ePostGreSQL
                 mySQL.Append("SELECT DISTINCT(d.Quelle) AS Quelle FROM tblDaten AS d ")
                 mySQL.Append("LEFT OUTER JOIN tblDatenZusatz AS dz ON d.GUID_Daten = dz.GUID_Daten ")
                 ' The backslash escapes the dot, so after substitution the pattern is
@@ -290,7 +290,7 @@ Partial Public Class clsDataMaintenance
                 ' not.
                 mySQL.Append("WHERE d.Quelle ~ '^[0-9]+\<DURCHGANG>' AND COALESCE(dz.Durchgang, 0) = 0 AND d.Quelle LIKE '<DURCHGANGSQL>%'")
 
-            Case Enums.eDBMS.Oracle
+            Case Enums.eDBMS.eOracle
                 mySQL.Append("SELECT DISTINCT d.Quelle AS Quelle FROM tblDaten d ")
                 mySQL.Append("LEFT OUTER JOIN tblDatenZusatz dz ON d.GUID_Daten = dz.GUID_Daten ")
                 mySQL.Append("WHERE REGEXP_LIKE(d.Quelle, '^[0-9]+\<DURCHGANG>') AND NVL(dz.Durchgang, 0) = 0 AND d.Quelle LIKE '<DURCHGANGSQL>%'")
@@ -348,13 +348,13 @@ Partial Public Class clsDataMaintenance
         _FFHSQLs.Clear()
 
         Select Case _App.NetObjects.Access.DBMS(DataBase.OLEDBConnection)
-            Case Enums.eDBMS.SQLServerCE
+            Case Enums.eDBMS.eSQLServerCompact
                 Exit Sub
 
             ' PostgreSQL and Oracle have no special handling here and fall through to the
             ' shared statement below.
-            Case Enums.eDBMS.PostgreSQL
-            Case Enums.eDBMS.Oracle
+            Case Enums.eDBMS.ePostGreSQL
+            Case Enums.eDBMS.eOracle
         End Select
 
         ' The self-join pairs each ID_KBS = -2 assessment with an ID_KBS = -1 row for the same
@@ -386,7 +386,7 @@ Partial Public Class clsDataMaintenance
                 _FFHSQLs.Add("UPDATE tblFFHBewertung SET ID_KBS=-1" & _
                              ", Bewertung_Gutachterlich=" & NZ(R("Bewertung"), 0) & _
                              ", Bewertung=NULL" & _
-                             ", Gutachterlich_Begruendung=" & FormatValue(strSQL, True, True, "", Enums.eDBMS.Unknown, False, False, False) & _
+                             ", Gutachterlich_Begruendung=" & FormatValue(strSQL, True, True, "", Enums.eDBMS.eUnbekannt, False, False, False) & _
                              ", Date_Changed=" & FormatDate(Now, DataBase.OLEDBConnection, True) & _
                              " WHERE GUID_Bewertung=" & FormatGUID(NZ(R("GUID_Bewertung").ToString, ""), DataBase.OLEDBConnection))
             Else
@@ -396,7 +396,7 @@ Partial Public Class clsDataMaintenance
                 ' built, not the time it runs.
                 _FFHSQLs.Add("UPDATE tblFFHBewertung SET " & _
                              "Bewertung_Gutachterlich=" & NZ(R("Bewertung"), 0) & _
-                             ", Gutachterlich_Begruendung=" & FormatValue(strSQL, True, True, "", Enums.eDBMS.Unknown, False, False, False) & _
+                             ", Gutachterlich_Begruendung=" & FormatValue(strSQL, True, True, "", Enums.eDBMS.eUnbekannt, False, False, False) & _
                              ", Date_Changed=" & FormatDate(Now, DataBase.OLEDBConnection, True) & _
                              " WHERE GUID_Bewertung=" & FormatGUID(NZ(R("GUID_Bewertung_New").ToString, ""), DataBase.OLEDBConnection))
 

@@ -295,7 +295,7 @@ Public Class clsDataMaintenanceSpecial
     ''' thresholds. ID_KBS_IN_SQL is inserted verbatim into IN (...), so it must be a
     ''' comma-separated list of numeric IDs.
     ''' </summary>
-    Public Function Update_FFH_Bewertungen(Optional ByVal Jahr As Integer = 0, Optional ByVal Flag_Zeitraum As Boolean = False, Optional ByVal Bundesland As eBundeslaender = eBundeslaender.Bund, Optional ByVal ID_Art As Integer = 0, Optional ByVal ID_KBS_IN_SQL As String = "") As Boolean
+    Public Function Update_FFH_Bewertungen(Optional ByVal Jahr As Integer = 0, Optional ByVal Flag_Zeitraum As Boolean = False, Optional ByVal Bundesland As eBundeslaender = eBundeslaender.Deutschland, Optional ByVal ID_Art As Integer = 0, Optional ByVal ID_KBS_IN_SQL As String = "") As Boolean
         Dim SQL As String = ""
         Dim rsData As DataSet = Nothing
         Dim sb As New Text.StringBuilder
@@ -343,7 +343,7 @@ Public Class clsDataMaintenanceSpecial
             ' For Bund only Flag_20016 counts. Any other state also accepts its own column,
             ' which is named after the enum's numeric value (Flag_<n>).
             Select Case Bundesland
-                Case eBundeslaender.Bund
+                Case eBundeslaender.Deutschland
                     sb.Append(" AND tblFFHKBS.Flag_20016 IN (1,-1)")
                 Case Else
                     sb.Append(" AND (tblFFHKBS.Flag_20016 IN (1,-1) OR tblFFHKBS.Flag_" & CStr(CInt(Bundesland)) & " IN (1,-1))")
@@ -410,17 +410,17 @@ Public Class clsDataMaintenanceSpecial
                 ' Defaults to the stored rating, so an unchanged result can be detected.
                 Bewertung_Neu = Bewertung
                 Select Case ID_DataType
-                    Case clsEnums.eFFHDataType.Bewertung
+                    Case clsEnums.eFFHDataType.DT_Integer
                         If intAWert = -1 Then Continue For
                         Bewertung_Neu = _App.NetObjects.Functions.GetFFHBewertung(intAWert, Grenze_A, Grenze_C)
                         ' Unchanged ratings skip the UPDATE, so Date_Changed only moves on
                         ' rows whose rating really changes.
                         If Bewertung = Bewertung_Neu Then Continue For
-                    Case clsEnums.eFFHDataType.Bewertung_MinMax
+                    Case clsEnums.eFFHDataType.DT_Double
                         If dblAWert = -1 Then Continue For
                         Bewertung_Neu = _App.NetObjects.Functions.GetFFHBewertung(dblAWert, Grenze_A, Grenze_C)
                         If Bewertung = Bewertung_Neu Then Continue For
-                    Case clsEnums.eFFHDataType.Bewertung_Prozentual
+                    Case clsEnums.eFFHDataType.DT_Prozent
                         If dblAWert = -1 Then Continue For
                         ' Clamp to 0 to 1: a negative value becomes 0, a value above 1 is read
                         ' as a percentage, and anything still above 1 becomes 1. For example,

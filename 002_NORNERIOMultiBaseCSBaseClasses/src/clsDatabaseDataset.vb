@@ -916,7 +916,7 @@ Public Class clsDataBaseDataset
                             ' The last GUID is kept in MSSQL form because it is passed back as the
                             ' resume point of the next page request. It is overwritten per row, so
                             ' the last row of a page decides where the next page starts.
-                            sLastGUIDForGUIDFieldName = NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(oRow.Item(oWorkTable.GUIDFieldName).ToString, Standard.BaseClasses.Enums.eDBMS.MSSQL, ",", True)
+                            sLastGUIDForGUIDFieldName = NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(oRow.Item(oWorkTable.GUIDFieldName).ToString, Standard.BaseClasses.Enums.eDBMS.eSQLServer, ",", True)
 
                         End If
 

@@ -216,7 +216,7 @@ Public Class clsDatenAnzahl
             Return
         End If
         Select Case Application.Database.DBMS
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSSQL, NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSSQLCE
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServerCompact
                 Data = Application.NetObjects.Access.GetDataSet(Application.Database.OLEDBConnection, "SELECT * FROM tblDatenAnzahl WHERE GUID_DatenAnzahl=" & clsGlobalFunctions.FormatGUID(_GUID_DatenAnzahl, Application.Database.OLEDBConnection, ",", True), Application.Database.CommandTimeOut, False, Application.Database.OLEDBTransaction, True, 0)
             Case Else
                 Data = Application.NetObjects.Access.GetDataSet(Application.Database.OLEDBConnection, "SELECT * FROM tblDatenAnzahl WHERE GUID_DatenAnzahl=" & clsGlobalFunctions.FormatGUID(_GUID_DatenAnzahl, Application.Database.OLEDBConnection, ",", True), Application.Database.CommandTimeOut, False, Application.Database.OLEDBTransaction, True, 0)
@@ -259,7 +259,7 @@ Public Class clsDatenAnzahl
         If HasLockedChilds = True Then Return False
 
         Select Case Application.Database.DBMS
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSSQL, NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSSQLCE
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServerCompact
                 If Application.NetObjects.Access.Execute(Application.Database.OLEDBConnection, "DELETE FROM tblDatenAnzahl WHERE GUID_DatenAnzahl=" & clsGlobalFunctions.FormatGUID(_GUID_DatenAnzahl, Application.Database.OLEDBConnection, ",", True), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True) > 0 Then
                     Call clsGlobalFunctions.UpdateChangeDateByGUID(Application, clsCloudTables.eCloudTables.tblDaten, _GUID_Daten, "")
                     ClearData(True)
@@ -297,7 +297,7 @@ Public Class clsDatenAnzahl
         ' second object for the same pair updates it instead of inserting another row.
         If clsGlobalFunctions.GUID_Empty(_GUID_DatenAnzahl) Then
             Select Case Application.Database.DBMS
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSSQL
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                     _GUID_DatenAnzahl = clsGlobalFunctions.FormatGUID_Std(CStr(clsGlobalFunctions.NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_DatenAnzahl", "tblDatenAnzahl", "ID_AnzahlTyp=" & _ID_AnzahlTyp & " AND GUID_Daten=" & clsGlobalFunctions.FormatGUID(_GUID_Daten, Application.Database.OLEDBConnection, ",", True), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "")).ToString)
                 Case Else
                     _GUID_DatenAnzahl = clsGlobalFunctions.FormatGUID_Std(CStr(clsGlobalFunctions.NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_DatenAnzahl", "tblDatenAnzahl", "ID_AnzahlTyp=" & _ID_AnzahlTyp & " AND GUID_Daten=" & clsGlobalFunctions.FormatGUID(_GUID_Daten, Application.Database.OLEDBConnection, ",", True), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "")).ToString)
@@ -315,7 +315,7 @@ Public Class clsDatenAnzahl
 
         Dim Count As Integer
         Select Case Application.Database.DBMS
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSSQL
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                 Count = Application.NetObjects.Access.DCount(Application.Database.OLEDBConnection, "*", "tblDatenAnzahl", "GUID_DatenAnzahl=" & clsGlobalFunctions.FormatGUID(_GUID_DatenAnzahl, Application.Database.OLEDBConnection, ",", True), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True)
             Case Else
                 Count = Application.NetObjects.Access.DCount(Application.Database.OLEDBConnection, "*", "tblDatenAnzahl", "GUID_DatenAnzahl=" & clsGlobalFunctions.FormatGUID(_GUID_DatenAnzahl, Application.Database.OLEDBConnection, ",", True), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True)
@@ -362,7 +362,7 @@ Public Class clsDatenAnzahl
             SQL.Append("Anzahl=" & _Anzahl & ", ")
             SQL.Append("GUID_Daten=" & clsGlobalFunctions.FormatGUID(_GUID_Daten, Application.Database.OLEDBConnection, ",", True))
             Select Case Application.Database.DBMS
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSSQL
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                     SQL.Append(" WHERE GUID_DatenAnzahl=" & clsGlobalFunctions.FormatGUID(_GUID_DatenAnzahl, Application.Database.OLEDBConnection, ",", True))
                 Case Else
                     SQL.Append(" WHERE GUID_DatenAnzahl=" & clsGlobalFunctions.FormatGUID(_GUID_DatenAnzahl, Application.Database.OLEDBConnection, ",", True))

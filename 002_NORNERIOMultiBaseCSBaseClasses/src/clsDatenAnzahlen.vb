@@ -146,7 +146,7 @@ Public Class clsDatenAnzahlen
 		If _App.Database.OLEDBConnection Is Nothing Then Return False
 		If HasLockedChilds = True Then Return False
 		Select Case _App.Database.DBMS
-			Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSSQL, NORNERIO.Standard.BaseClasses.Enums.eDBMS.PostgreSQL
+			Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer, NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
 				If _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "DELETE FROM tblDatenAnzahl WHERE GUID_Daten=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(_GUID_Daten, _App.Database.OLEDBConnection, ",", True), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True) > 0 Then
 					clsGlobalFunctions.UpdateChangeDateByGUID(_App, clsCloudTables.eCloudTables.tblDaten, _GUID_Daten, "")
 					Reset()
@@ -182,7 +182,7 @@ Public Class clsDatenAnzahlen
 		' field have NULL here and are kept.
 		SQL.Append("AND (tblUserFields.Flag_Deleted=0 OR tblUserFields.Flag_Deleted IS NULL)")
 		Select Case _App.NetObjects.Access.DBMS(_App.Database.OLEDBConnection)
-			Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSSQLCE
+			Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServerCompact
 				' SQL Server CE gets the plain LEFT JOIN spelling.
 				SQL.Replace("LEFT OUTER JOIN", "LEFT JOIN")
 		End Select

@@ -145,7 +145,7 @@ Public Class clsDatenLog
         If _App.Version.AppType < Enums.eAPPTYPE.Daten Then Return False
 
         If GUID_Daten.Trim = "" Then Return False
-        If clsGlobalFunctions.GUID_Equal(GUID_Daten, System.Guid.Empty.ToString) Then Return False
+        If Standard.Components.clsGlobalFunctions.GUID_Equal(GUID_Daten, System.Guid.Empty.ToString) Then Return False
 
         Select Case Table
             Case eLogTable.tblDaten
@@ -156,12 +156,12 @@ Public Class clsDatenLog
 
         ' Reads the stored value. NULL becomes "", so a NULL field and an empty new value
         ' count as unchanged, and no entry is written.
-        sValueOld = clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, FieldName, sTable, "GUID_Daten=" & clsGlobalFunctions.FormatGUID(GUID_Daten, _App.Database.OLEDBConnection, ",", True)), "").ToString
+        sValueOld = Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, FieldName, sTable, "GUID_Daten=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Daten, _App.Database.OLEDBConnection, ",", True)), "").ToString
         ' A GUID value is compared as a GUID rather than as text.
-        If clsGlobalFunctions.IsGUID(sValueOld) Then
-            If clsGlobalFunctions.GUID_Equal(sValueOld, ValueNew) = True Then Return True
+        If Standard.Components.clsGlobalFunctions.IsGUID(sValueOld) Then
+            If Standard.Components.clsGlobalFunctions.GUID_Equal(sValueOld, ValueNew) = True Then Return True
         Else
-            If clsGlobalFunctions.Is_Equal(sValueOld, ValueNew) = True Then Return True
+            If Standard.Components.clsGlobalFunctions.Is_Equal(sValueOld, ValueNew) = True Then Return True
         End If
         Return AddLog(GUID_Daten, Table, FieldName, sValueOld, ValueNew, Description, LogText)
 
@@ -189,7 +189,7 @@ Public Class clsDatenLog
         If _App.Version.AppType < Enums.eAPPTYPE.Daten Then Return False
 
         If GUID_Daten.Trim = "" Then Return False
-        If clsGlobalFunctions.GUID_Equal(GUID_Daten, System.Guid.Empty.ToString) Then Return False
+        If Standard.Components.clsGlobalFunctions.GUID_Equal(GUID_Daten, System.Guid.Empty.ToString) Then Return False
 
         Select Case Table
             Case eLogTable.tblDaten
@@ -201,29 +201,29 @@ Public Class clsDatenLog
         ' Column order must match the list in StoreLogs: GUID_Log, GUID_Daten, Tablename,
         ' Fieldname, ValueOld, ValueNew, Description, GUID_User, ChangeDate, LogText. Every
         ' entry gets a new GUID as its key.
-        sLine.Append(clsGlobalFunctions.FormatGUID(System.Guid.NewGuid.ToString, _App.Database.OLEDBConnection, ",", True) & ",")
-        sLine.Append(clsGlobalFunctions.FormatGUID(GUID_Daten, _App.Database.OLEDBConnection, ",", True) & ",")
-        sLine.Append(clsGlobalFunctions.FormatValue(sTable, True, True) & ",")
-        sLine.Append(clsGlobalFunctions.FormatValue(FieldName, True, True) & ",")
-        sLine.Append(clsGlobalFunctions.FormatValue(ValueOld, True, True) & ",")
-        sLine.Append(clsGlobalFunctions.FormatValue(ValueNew, True, True) & ",")
-        sLine.Append(clsGlobalFunctions.FormatValue(Description, True, True) & ",")
-        sLine.Append(clsGlobalFunctions.FormatGUID(_App.User.GUID_User, _App.Database.OLEDBConnection, ",", True) & ",")
+        sLine.Append(Standard.Components.clsGlobalFunctions.FormatGUID(System.Guid.NewGuid.ToString, _App.Database.OLEDBConnection, ",", True) & ",")
+        sLine.Append(Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Daten, _App.Database.OLEDBConnection, ",", True) & ",")
+        sLine.Append(Standard.Components.clsGlobalFunctions.FormatValue(sTable, True, True) & ",")
+        sLine.Append(Standard.Components.clsGlobalFunctions.FormatValue(FieldName, True, True) & ",")
+        sLine.Append(Standard.Components.clsGlobalFunctions.FormatValue(ValueOld, True, True) & ",")
+        sLine.Append(Standard.Components.clsGlobalFunctions.FormatValue(ValueNew, True, True) & ",")
+        sLine.Append(Standard.Components.clsGlobalFunctions.FormatValue(Description, True, True) & ",")
+        sLine.Append(Standard.Components.clsGlobalFunctions.FormatGUID(_App.User.GUID_User, _App.Database.OLEDBConnection, ",", True) & ",")
         ' The change date is the time the entry is cached, not the time Store writes it.
-        sLine.Append(clsGlobalFunctions.FormatDate(Now, _App.Database.OLEDBConnection, True) & ",")
+        sLine.Append(Standard.Components.clsGlobalFunctions.FormatDate(Now, _App.Database.OLEDBConnection, True) & ",")
 
         Select Case _App.Database.DBMS
-            Case Enums.eDBMS.SQLServerCEOleDB
+            Case Enums.eDBMS.eSQLServerCompact
                 ' With SQL Server CE only the first 4000 characters of LogText are kept. A
                 ' 5000-character text is stored as its first 4000. Other systems get the full
                 ' text.
                 If LogText.Length > 4000 Then
-                    sLine.Append(clsGlobalFunctions.FormatValue(LogText.Substring(0, 4000), True, True))
+                    sLine.Append(Standard.Components.clsGlobalFunctions.FormatValue(LogText.Substring(0, 4000), True, True))
                 Else
-                    sLine.Append(clsGlobalFunctions.FormatValue(LogText, True, True))
+                    sLine.Append(Standard.Components.clsGlobalFunctions.FormatValue(LogText, True, True))
                 End If
             Case Else
-                sLine.Append(clsGlobalFunctions.FormatValue(LogText, True, True))
+                sLine.Append(Standard.Components.clsGlobalFunctions.FormatValue(LogText, True, True))
         End Select
 
         ' GetItems may return a list that is not yet in _SQLs, so SetItems must follow the
@@ -252,14 +252,14 @@ Public Class clsDatenLog
         If CountLogs(Table) = 0 Then Return True
 
         Select Case _App.Database.DBMS
-            Case Enums.eDBMS.MySQLOleDB, Enums.eDBMS.SQLServerCEOleDB
+            Case Enums.eDBMS.eMySQL, Enums.eDBMS.eSQLServerCompact
             Case Else
                 Return False
         End Select
 
         For Each sLines As String In GetItems(Table)
             Select Case _App.Database.DBMS
-                Case Enums.eDBMS.MySQLOleDB
+                Case Enums.eDBMS.eMySQL
                     ' MySQL gets one multi-row INSERT per batch. The length check comes after
                     ' the append, so a batch ends with the tuple that crossed the limit. With
                     ' MaxQueryLength 10000, a batch is sent once it is longer than 9900
@@ -272,7 +272,7 @@ Public Class clsDatenLog
                         StoreLogs(sb.ToString)
                         sb.Clear()
                     End If
-                Case Enums.eDBMS.SQLServerCEOleDB
+                Case Enums.eDBMS.eSQLServerCompact
                     ' SQL Server CE gets one INSERT per entry.
                     sb.Append("(")
                     sb.Append(sLines)
@@ -326,7 +326,7 @@ Public Class clsDatenLog
         ' The outer join keeps entries whose user is missing from tblUser. Their Benutzername
         ' is then NULL.
         sb.Append("LEFT OUTER JOIN tblUser ON tblDatenLog.GUID_User=tblUser.GUID_User ")
-        sb.Append("WHERE GUID_Daten=" & clsGlobalFunctions.FormatGUID(GUID_Daten, _App.Database.OLEDBConnection, ",", True))
+        sb.Append("WHERE GUID_Daten=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Daten, _App.Database.OLEDBConnection, ",", True))
 
         _LogDataTable = _App.Database.GetDataset(sb.ToString).Tables(0)
 

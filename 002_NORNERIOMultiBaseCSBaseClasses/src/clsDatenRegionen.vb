@@ -243,7 +243,7 @@ Public Class clsDatenRegionen
             End If
 
             Select Case Me.Applikation.Database.DBMS
-                Case Enums.eDBMS.Access, Enums.eDBMS.Oracle, Enums.eDBMS.MySQL
+                Case Enums.eDBMS.eAccess, Enums.eDBMS.eOracle, Enums.eDBMS.eMySQL
                 Case Else
                     RaiseEvent LogError("Das DBMS wird nicht unterstützt.")
                     Exit Function
@@ -399,21 +399,21 @@ Public Class clsDatenRegionen
                 Select Case Me.Modus
                     Case eModus.ShapeFile
                         Select Case Me.Applikation.Database.DBMS
-                            Case Enums.eDBMS.Oracle
+                            Case Enums.eDBMS.eOracle
                                 ' Batch size is 1000 rows for Oracle and MySQL and 5000 for
                                 ' Access; all three queries must use the same condition as the
                                 ' counts above.
                                 SQL = "SELECT tblDaten.GUID_Daten AS GUID_Daten, tblDaten.xWGS84 AS xWGS84, tblDaten.yWGS84 AS yWGS84, tblDaten.ID_Toleranz AS ID_Toleranz FROM tblDaten WHERE NOT GUID_Daten IN (SELECT DISTINCT GUID_Daten FROM tblDatenRegionen WHERE Bundesland IS NULL) AND ROWNUM < 1001"
-                            Case Enums.eDBMS.MySQL
+                            Case Enums.eDBMS.eMySQL
                                 SQL = "SELECT tblDaten.GUID_Daten AS GUID_Daten, tblDaten.xWGS84 AS xWGS84, tblDaten.yWGS84 AS yWGS84, tblDaten.ID_Toleranz AS ID_Toleranz FROM tblDaten WHERE NOT GUID_Daten IN (SELECT DISTINCT GUID_Daten FROM tblDatenRegionen WHERE Bundesland IS NULL) LIMIT 1000"
                             Case Else
                                 SQL = "SELECT TOP (5000) tblDaten.GUID_Daten AS GUID_Daten, tblDaten.xWGS84 AS xWGS84, tblDaten.yWGS84 AS yWGS84, tblDaten.ID_Toleranz AS ID_Toleranz FROM tblDaten WHERE NOT GUID_Daten IN (SELECT DISTINCT GUID_Daten FROM tblDatenRegionen WHERE Bundesland IS NULL)"
                         End Select
                     Case Else
                         Select Case Me.Applikation.Database.DBMS
-                            Case Enums.eDBMS.Oracle
+                            Case Enums.eDBMS.eOracle
                                 SQL = "SELECT tblDaten.GUID_Daten AS GUID_Daten, tblDaten.xWGS84 AS xWGS84, tblDaten.yWGS84 AS yWGS84, tblDaten.ID_Toleranz AS ID_Toleranz FROM tblDaten WHERE NOT GUID_Daten IN (SELECT DISTINCT GUID_Daten FROM tblDatenRegionen WHERE NOT Bundesland IS NULL) AND ROWNUM < 1001"
-                            Case Enums.eDBMS.MySQL
+                            Case Enums.eDBMS.eMySQL
                                 SQL = "SELECT tblDaten.GUID_Daten AS GUID_Daten, tblDaten.xWGS84 AS xWGS84, tblDaten.yWGS84 AS yWGS84, tblDaten.ID_Toleranz AS ID_Toleranz FROM tblDaten WHERE NOT GUID_Daten IN (SELECT DISTINCT GUID_Daten FROM tblDatenRegionen WHERE NOT Bundesland IS NULL) LIMIT 1000"
                             Case Else
                                 SQL = "SELECT TOP (5000) tblDaten.GUID_Daten AS GUID_Daten, tblDaten.xWGS84 AS xWGS84, tblDaten.yWGS84 AS yWGS84, tblDaten.ID_Toleranz AS ID_Toleranz FROM tblDaten WHERE NOT GUID_Daten IN (SELECT DISTINCT GUID_Daten FROM tblDatenRegionen WHERE NOT Bundesland IS NULL)"
@@ -695,7 +695,7 @@ Public Class clsDatenRegionen
                         ID_DatenRegion += 1
 
                         Select Case Me.Applikation.Database.DBMS
-                            Case Enums.eDBMS.Access
+                            Case Enums.eDBMS.eAccess
                                 ' For Access, the GUID is added to an IN list and the values
                                 ' to a multi-row VALUES list, both sent later in one
                                 ' statement. A record with several regions adds its GUID
@@ -714,7 +714,7 @@ Public Class clsDatenRegionen
                                   FormatValue(Datenwert.Region, True) & "," &
                                   FormatValue(Datenwert.Bundesland, False, True, "-1") & ")")
 
-                            Case Enums.eDBMS.Oracle, Enums.eDBMS.MySQL
+                            Case Enums.eDBMS.eOracle, Enums.eDBMS.eMySQL
                                 strSQLDelete.Clear()
 
                                 Select Case Me.Modus
@@ -762,7 +762,7 @@ Public Class clsDatenRegionen
 
                     Next
                     Select Case Me.Applikation.Database.DBMS
-                        Case Enums.eDBMS.Access
+                        Case Enums.eDBMS.eAccess
                             ' Sends the buffered Access delete and insert once either text
                             ' exceeds MaxQueryLength. The check runs after each record, so a
                             ' statement can pass the limit by one record's rows. The delete
@@ -811,7 +811,7 @@ Public Class clsDatenRegionen
                 ' pass. The next selection then excludes these records, and the next DMax sees
                 ' their IDs.
                 Select Case Me.Applikation.Database.DBMS
-                    Case Enums.eDBMS.Access
+                    Case Enums.eDBMS.eAccess
                         If strSQLDelete.Length > 0 Then
                             Select Case Me.Modus
                                 Case eModus.ShapeFile
@@ -878,7 +878,7 @@ Public Class clsDatenRegionen
             ' Only buffers left after Exit Do through CancelRequested reach this point; each
             ' finished batch has already been written.
             Select Case Me.Applikation.Database.DBMS
-                Case Enums.eDBMS.Access
+                Case Enums.eDBMS.eAccess
                     If strSQLDelete.Length > 0 Then
                         Select Case Me.Modus
                             Case eModus.ShapeFile

@@ -101,9 +101,9 @@ Partial Public Class clsDatenTransfer
 
                 ' The Oracle source gets no schema prefix. Postgres and SQL Server use the schema
                 ' of the program's connection. Any other system also gets no prefix.
-                Case Standard.BaseClasses.Enums.eDBMS.Oracle : strSchemaSource = ""
-                Case Standard.BaseClasses.Enums.eDBMS.Postgres : strSchemaSource = Me.Application.NetObjects.Access.GetSchemaName(Me.Application.Database.OLEDBConnection)
-                Case Standard.BaseClasses.Enums.eDBMS.MicrosoftSQLServer : strSchemaSource = Me.Application.NetObjects.Access.GetSchemaName(Me.Application.Database.OLEDBConnection)
+                Case Standard.BaseClasses.Enums.eDBMS.eOracle : strSchemaSource = ""
+                Case Standard.BaseClasses.Enums.eDBMS.ePostGreSQL : strSchemaSource = Me.Application.NetObjects.Access.GetSchemaName(Me.Application.Database.OLEDBConnection)
+                Case Standard.BaseClasses.Enums.eDBMS.eSQLServer : strSchemaSource = Me.Application.NetObjects.Access.GetSchemaName(Me.Application.Database.OLEDBConnection)
 
             End Select
 
@@ -116,9 +116,9 @@ Partial Public Class clsDatenTransfer
             Select Case intDBMS_Target
 
                 ' Only a SQL Server target uses SchemaName as the table prefix.
-                Case Standard.BaseClasses.Enums.eDBMS.Oracle : strSchema = ""
-                Case Standard.BaseClasses.Enums.eDBMS.Postgres : strSchema = ""
-                Case Standard.BaseClasses.Enums.eDBMS.MicrosoftSQLServer : strSchema = Me.SchemaName
+                Case Standard.BaseClasses.Enums.eDBMS.eOracle : strSchema = ""
+                Case Standard.BaseClasses.Enums.eDBMS.ePostGreSQL : strSchema = ""
+                Case Standard.BaseClasses.Enums.eDBMS.eSQLServer : strSchema = Me.SchemaName
 
             End Select
 
@@ -314,8 +314,8 @@ Partial Public Class clsDatenTransfer
 
                 ' existiert in der Datenbank bereits ein Geometrie-Feld
                 Select Case intDBMS_Target
-                    Case Standard.BaseClasses.Enums.eDBMS.Postgres,
-                         Standard.BaseClasses.Enums.eDBMS.MicrosoftSQLServer
+                    Case Standard.BaseClasses.Enums.eDBMS.ePostGreSQL,
+                         Standard.BaseClasses.Enums.eDBMS.eSQLServer
                         ' The GEOM check runs only for Postgres and SQL Server targets. On other
                         ' systems InsertRowsToTable always gets False.
                         blnGeomZ = Application.NetObjects.Access.ExistField(Connection, strSchema & Me.TableName, "GEOM")
@@ -395,7 +395,7 @@ Partial Public Class clsDatenTransfer
                                         ' Prüfen, ob der Datensatz in der Zieldatenbank vorhanden ist.
                                         ' (Voraussätzung ist wird zurzeit nur bei Postgres durchgeführt)
 
-                                        If intDBMS_Target = Standard.BaseClasses.Enums.eDBMS.Postgres Then
+                                        If intDBMS_Target = Standard.BaseClasses.Enums.eDBMS.ePostGreSQL Then
 
                                             dstExisting = Me.Application.NetObjects.Access.GetDataSet(Me.Connection, "SELECT GUID_Daten AS GUID_Daten FROM " & strSchema & Me.TableName & " WHERE GUID_Daten IN (" & stbDeleteGUIDs.ToString() & ")",
                                                                                                      Me.CommandTimeOut, False, Nothing, True, 0)

@@ -67,23 +67,23 @@ Partial Public Class clsDatenTransfer
                 ' A null ID_Daten counts as 0. After the first such row, every further row
                 ' with a null ID is skipped. The check runs before anything is appended, so
                 ' skipped rows leave no stray separator.
-                If _InsertedIDs.Contains(CInt(clsGlobalFunctions.NZ(oDataRow.Item("ID_Daten"), 0))) Then Continue For
+                If _InsertedIDs.Contains(CInt(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("ID_Daten"), 0))) Then Continue For
                 ' The ID is recorded before its statement runs. It stays in _InsertedIDs even
                 ' if that statement later fails.
-                _InsertedIDs.Add(CInt(clsGlobalFunctions.NZ(oDataRow.Item("ID_Daten"), 0)))
+                _InsertedIDs.Add(CInt(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("ID_Daten"), 0)))
 
                 Select Case oDBMS
-                    Case eDBMS.SQLServer
+                    Case eDBMS.eSQLServer
                         ' SQL Server collects every row into one multi-row VALUES list. The
                         ' comma is written only before the second and later tuples.
                         If strCommand.Length > 0 Then strCommand.Append(",")
-                    Case eDBMS.Oracle
+                    Case eDBMS.eOracle
                         ' Oracle's INSERT ALL needs its own "INTO table (columns) VALUES"
                         ' clause for each row.
                         strCommand.Append("INTO " & Schema & TableName & " " & strFields.ToString & " ")
                     ' PostgreSQL needs no prefix because each row is sent as its own INSERT
                     ' below.
-                    Case eDBMS.PostgreSQL
+                    Case eDBMS.ePostGreSQL
 
                 End Select
 
@@ -94,13 +94,13 @@ Partial Public Class clsDatenTransfer
                 strCommand.Append("(")
 
                 ' A null ID is written as 0, the same value the duplicate check uses.
-                strCommand.Append(clsGlobalFunctions.NZ(oDataRow.Item("ID_Daten"), 0) & ", ")
-                strCommand.Append(clsGlobalFunctions.FormatGUID(clsGlobalFunctions.NZ(oDataRow.Item("GUID_Daten"), "").ToString, oDBMS, ",") & ", ")
+                strCommand.Append(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("ID_Daten"), 0) & ", ")
+                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatGUID(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("GUID_Daten"), "").ToString, oDBMS, ",") & ", ")
 
                 ' The source coordinates are read as WGS84. The projection below always uses
                 ' 4326 as its source system.
-                xValue = clsGlobalFunctions.DBValueToNullableDouble(clsGlobalFunctions.NZ(oDataRow.Item("xWGS84"), 0))
-                yValue = clsGlobalFunctions.DBValueToNullableDouble(clsGlobalFunctions.NZ(oDataRow.Item("yWGS84"), 0))
+                xValue = Standard.Components.clsGlobalFunctions.DBValueToNullableDouble(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("xWGS84"), 0))
+                yValue = Standard.Components.clsGlobalFunctions.DBValueToNullableDouble(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("yWGS84"), 0))
 
                 ' Projection only runs when the target system differs from WGS84. For EPSG
                 ' 4326 the values pass through unchanged.
@@ -154,286 +154,286 @@ Partial Public Class clsDatenTransfer
                     If AttributFields.Contains(enumValue) Then
                         Select Case enumValue
                             Case eDataTransferField.Art_Deutsch
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Art_Deutsch"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Art_Deutsch"), "")) & ", ")
                             Case eDataTransferField.Art_Wissenschaftlich
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Art_Wissenschaftlich"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Art_Wissenschaftlich"), "")) & ", ")
                             Case eDataTransferField.Beobachter
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Beobachter"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Beobachter"), "")) & ", ")
                             Case eDataTransferField.Bestimmer
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Bestimmer"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Bestimmer"), "")) & ", ")
                             Case eDataTransferField.Datum
                                 ' Date literals depend on the target database, so the
                                 ' connection is passed to FormatDate. A missing source column
                                 ' makes DataRow.Item throw for any selected field.
-                                strCommand.Append(clsGlobalFunctions.FormatDate(clsGlobalFunctions.DBValueToNullableDate(oDataRow.Item("Datum")), Connection) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatDate(Standard.Components.clsGlobalFunctions.DBValueToNullableDate(oDataRow.Item("Datum")), Connection) & ", ")
                             Case eDataTransferField.Monat
                                 ' ID and number fields fall back to 0 when null and are passed
                                 ' with False, unlike text fields.
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Monat"), 0), False) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Monat"), 0), False) & ", ")
                             Case eDataTransferField.Jahr
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Jahr"), 0), False) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Jahr"), 0), False) & ", ")
                             Case eDataTransferField.GUID_Beobachter
-                                strCommand.Append(clsGlobalFunctions.FormatGUID(clsGlobalFunctions.NZ(oDataRow.Item("GUID_Beobachter"), "").ToString, oDBMS, ",") & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatGUID(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("GUID_Beobachter"), "").ToString, oDBMS, ",") & ", ")
                             Case eDataTransferField.GUID_Bestimmer
-                                strCommand.Append(clsGlobalFunctions.FormatGUID(clsGlobalFunctions.NZ(oDataRow.Item("GUID_Bestimmer"), "").ToString, oDBMS, ",") & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatGUID(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("GUID_Bestimmer"), "").ToString, oDBMS, ",") & ", ")
                             Case eDataTransferField.ID_Art
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("ID_Art"), 0), False) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("ID_Art"), 0), False) & ", ")
                             Case eDataTransferField.ID_Kategorie
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("ID_Kategorie"), 0), False) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("ID_Kategorie"), 0), False) & ", ")
                             Case eDataTransferField.Kategorie
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Kategorie"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Kategorie"), "")) & ", ")
                             Case eDataTransferField.Ortsbezeichnung
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Ortsbezeichnung"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Ortsbezeichnung"), "")) & ", ")
                             Case eDataTransferField.Weitere_Beobachter
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Weitere_Beobachter"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Weitere_Beobachter"), "")) & ", ")
                             Case eDataTransferField.MTB
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("MTB"), 0), False) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("MTB"), 0), False) & ", ")
                             Case eDataTransferField.MTBQ
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("MTBQ"), 0), False) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("MTBQ"), 0), False) & ", ")
                             Case eDataTransferField.Raster
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Raster"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Raster"), "")) & ", ")
                             Case eDataTransferField.ID_Toleranz
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("ID_Toleranz"), 0), False) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("ID_Toleranz"), 0), False) & ", ")
                             Case eDataTransferField.Toleranz
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Toleranz"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Toleranz"), "")) & ", ")
                             Case eDataTransferField.Biotop
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Biotop"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Biotop"), "")) & ", ")
                             Case eDataTransferField.Hoehe
                                 ' Height and the count fields fall back to the text "NULL"
                                 ' instead of 0, so a missing value is not stored as zero.
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Hoehe"), "NULL"), False) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Hoehe"), "NULL"), False) & ", ")
                             Case eDataTransferField.Region
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Region"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Region"), "")) & ", ")
                             Case eDataTransferField.Quelle
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Quelle"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Quelle"), "")) & ", ")
                             Case eDataTransferField.ID_Verhalten
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("ID_Verhalten"), 0), False) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("ID_Verhalten"), 0), False) & ", ")
                             Case eDataTransferField.Verhalten
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Verhalten"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Verhalten"), "")) & ", ")
                             Case eDataTransferField.ID_Reproduktion
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("ID_Reproduktion"), 0), False) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("ID_Reproduktion"), 0), False) & ", ")
                             Case eDataTransferField.Reproduktion
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Reproduktion"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Reproduktion"), "")) & ", ")
                             Case eDataTransferField.ID_Nachweistyp
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("ID_Nachweistyp"), 0), False) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("ID_Nachweistyp"), 0), False) & ", ")
                             Case eDataTransferField.Nachweistyp
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Nachweistyp"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Nachweistyp"), "")) & ", ")
                             Case eDataTransferField.ID_Qualitaet
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("ID_Qualitaet"), 0), False) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("ID_Qualitaet"), 0), False) & ", ")
                             Case eDataTransferField.Qualitaet
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Qualitaet"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Qualitaet"), "")) & ", ")
                             Case eDataTransferField.ID_Besatz
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("ID_Besatz"), 0), False) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("ID_Besatz"), 0), False) & ", ")
                             Case eDataTransferField.Besatz
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Besatz"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Besatz"), "")) & ", ")
                             Case eDataTransferField.ID_Revierstatus
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("ID_Revierstatus"), 0), False) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("ID_Revierstatus"), 0), False) & ", ")
                             Case eDataTransferField.Revierstatus
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Revierstatus"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Revierstatus"), "")) & ", ")
                             Case eDataTransferField.ID_Quartiertyp
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("ID_Quartiertyp"), 0), False) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("ID_Quartiertyp"), 0), False) & ", ")
                             Case eDataTransferField.Quartiertyp
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Quartiertyp"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Quartiertyp"), "")) & ", ")
                             Case eDataTransferField.Details
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Details"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Details"), "")) & ", ")
                             Case eDataTransferField.ID_Einheit
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("ID_Einheit"), 0), False) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("ID_Einheit"), 0), False) & ", ")
                             Case eDataTransferField.Einheit
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Einheit"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Einheit"), "")) & ", ")
                             Case eDataTransferField.AnzahlMaennl
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("AnzahlMaennl"), "NULL"), False) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("AnzahlMaennl"), "NULL"), False) & ", ")
                             Case eDataTransferField.AnzahlWeibl
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("AnzahlWeibl"), "NULL"), False) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("AnzahlWeibl"), "NULL"), False) & ", ")
                             Case eDataTransferField.AnzahlBluehend
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("AnzahlBluehend"), "NULL"), False) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("AnzahlBluehend"), "NULL"), False) & ", ")
                             Case eDataTransferField.AnzahlNichtBluehend
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("AnzahlNichtBluehend"), "NULL"), False) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("AnzahlNichtBluehend"), "NULL"), False) & ", ")
                             Case eDataTransferField.ID_Herausgabegenauigkeit
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("ID_Herausgabegenauigkeit"), 0), False) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("ID_Herausgabegenauigkeit"), 0), False) & ", ")
                             Case eDataTransferField.Herausgabegenauigkeit
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Herausgabegenauigkeit"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Herausgabegenauigkeit"), "")) & ", ")
                             Case eDataTransferField.ID_Verwendung
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("ID_Verwendung"), 0), False) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("ID_Verwendung"), 0), False) & ", ")
                             Case eDataTransferField.Verwendung
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Verwendung"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Verwendung"), "")) & ", ")
                             Case eDataTransferField.GUID_Sammlung
-                                strCommand.Append(clsGlobalFunctions.FormatGUID(clsGlobalFunctions.NZ(oDataRow.Item("GUID_Sammlung"), "").ToString, oDBMS, ",") & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatGUID(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("GUID_Sammlung"), "").ToString, oDBMS, ",") & ", ")
                             Case eDataTransferField.Sammlung
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Sammlung"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Sammlung"), "")) & ", ")
                             Case eDataTransferField.GUID_Herkunft
-                                strCommand.Append(clsGlobalFunctions.FormatGUID(clsGlobalFunctions.NZ(oDataRow.Item("GUID_Herkunft"), "").ToString, oDBMS, ",") & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatGUID(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("GUID_Herkunft"), "").ToString, oDBMS, ",") & ", ")
                             Case eDataTransferField.Herkunft
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Herkunft"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Herkunft"), "")) & ", ")
                             Case eDataTransferField.GUID_Atlas
-                                strCommand.Append(clsGlobalFunctions.FormatGUID(clsGlobalFunctions.NZ(oDataRow.Item("GUID_Atlas"), "").ToString, oDBMS, ",") & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatGUID(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("GUID_Atlas"), "").ToString, oDBMS, ",") & ", ")
                             Case eDataTransferField.Atlas
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Atlas"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Atlas"), "")) & ", ")
                             Case eDataTransferField.GUID_Datenbankherkunft
-                                strCommand.Append(clsGlobalFunctions.FormatGUID(clsGlobalFunctions.NZ(oDataRow.Item("GUID_Datenbankherkunft"), "").ToString, oDBMS, ",") & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatGUID(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("GUID_Datenbankherkunft"), "").ToString, oDBMS, ",") & ", ")
                             Case eDataTransferField.Datenbankherkunft
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Datenbankherkunft"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Datenbankherkunft"), "")) & ", ")
                             Case eDataTransferField.ID_Alter
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("ID_Alter"), 0), False) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("ID_Alter"), 0), False) & ", ")
                             Case eDataTransferField.Alter
                                 ' The Alter field reads the source column Altersdefinition,
                                 ' not a column named Alter.
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Altersdefinition"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Altersdefinition"), "")) & ", ")
                             Case eDataTransferField.Anzahl_Min
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Anzahl_Min"), "NULL"), False) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Anzahl_Min"), "NULL"), False) & ", ")
                             Case eDataTransferField.Anzahl_Max
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Anzahl_Max"), "NULL"), False) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Anzahl_Max"), "NULL"), False) & ", ")
                             Case eDataTransferField.ID_GenauigkeitDatum
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("ID_GenauigkeitDatum"), 0), False) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("ID_GenauigkeitDatum"), 0), False) & ", ")
                             Case eDataTransferField.GenauigkeitDatum
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("GenauigkeitDatum"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("GenauigkeitDatum"), "")) & ", ")
                             Case eDataTransferField.ID_GenauigkeitAnzahl
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("ID_GenauigkeitAnzahl"), 0), False) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("ID_GenauigkeitAnzahl"), 0), False) & ", ")
                             Case eDataTransferField.GenauigkeitAnzahl
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("GenauigkeitAnzahl"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("GenauigkeitAnzahl"), "")) & ", ")
                             Case eDataTransferField.ID_Nachweissicherheit
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("ID_Nachweissicherheit"), 0), False) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("ID_Nachweissicherheit"), 0), False) & ", ")
                             Case eDataTransferField.Nachweissicherheit
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Nachweissicherheit"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Nachweissicherheit"), "")) & ", ")
                             Case eDataTransferField.ID_Art_Negativnachweis
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("ID_Art_Negativnachweis"), 0), False) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("ID_Art_Negativnachweis"), 0), False) & ", ")
                             Case eDataTransferField.ID_Art_NichtKartiert
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("ID_Art_NichtKartiert"), 0), False) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("ID_Art_NichtKartiert"), 0), False) & ", ")
                             Case eDataTransferField.Erfassungsname
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Erfassungsname"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Erfassungsname"), "")) & ", ")
                             Case eDataTransferField.Flag_Basisort
                                 ' The boolean literal differs per database, so the DBMS is
                                 ' passed along.
-                                strCommand.Append(clsGlobalFunctions.FormatBoolean(clsGlobalFunctions.NZ(oDataRow.Item("Flag_Basisort"), 0), oDBMS) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatBoolean(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Flag_Basisort"), 0), oDBMS) & ", ")
                             Case eDataTransferField.Datum_GeprueftAm
-                                strCommand.Append(clsGlobalFunctions.FormatDate(clsGlobalFunctions.DBValueToNullableDate(oDataRow.Item("Datum_GeprueftAm")), Connection) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatDate(Standard.Components.clsGlobalFunctions.DBValueToNullableDate(oDataRow.Item("Datum_GeprueftAm")), Connection) & ", ")
                             Case eDataTransferField.GUID_GeprueftVon
-                                strCommand.Append(clsGlobalFunctions.FormatGUID(clsGlobalFunctions.NZ(oDataRow.Item("GUID_GeprueftVon"), "").ToString, oDBMS, ",") & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatGUID(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("GUID_GeprueftVon"), "").ToString, oDBMS, ",") & ", ")
                             Case eDataTransferField.GeprueftVon
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("GeprueftVon"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("GeprueftVon"), "")) & ", ")
                             Case eDataTransferField.Geprueft_Info
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Geprueft_Info"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Geprueft_Info"), "")) & ", ")
                             Case eDataTransferField.ID_Geschlecht
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("ID_Geschlecht"), 0), False) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("ID_Geschlecht"), 0), False) & ", ")
                             Case eDataTransferField.Geschlecht
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Geschlecht"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Geschlecht"), "")) & ", ")
                             Case eDataTransferField.Aktenzeichen
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Aktenzeichen"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Aktenzeichen"), "")) & ", ")
                             Case eDataTransferField.Bemerkung
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Bemerkung"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Bemerkung"), "")) & ", ")
                             Case eDataTransferField.Autor
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Autor"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Autor"), "")) & ", ")
                             Case eDataTransferField.Natura2000
                                 ' The Natura2000 field is filled from the source column FFH.
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("FFH"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("FFH"), "")) & ", ")
                             Case eDataTransferField.BNatSchG
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("BNatSchG"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("BNatSchG"), "")) & ", ")
                             Case eDataTransferField.RL_BW
                                 ' RL_BW through RL_BE read the numbered source columns RL20001
                                 ' to RL20017. Changing the mapping needs both the enum case
                                 ' and the column name updated.
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("RL20001"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("RL20001"), "")) & ", ")
                             Case eDataTransferField.RL_BY
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("RL20002"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("RL20002"), "")) & ", ")
                             Case eDataTransferField.RL_BB
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("RL20003"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("RL20003"), "")) & ", ")
                             Case eDataTransferField.RL_HB
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("RL20004"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("RL20004"), "")) & ", ")
                             Case eDataTransferField.RL_HH
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("RL20005"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("RL20005"), "")) & ", ")
                             Case eDataTransferField.RL_HE
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("RL20006"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("RL20006"), "")) & ", ")
                             Case eDataTransferField.RL_MV
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("RL20007"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("RL20007"), "")) & ", ")
                             Case eDataTransferField.RL_NI
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("RL20008"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("RL20008"), "")) & ", ")
                             Case eDataTransferField.RL_NW
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("RL20009"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("RL20009"), "")) & ", ")
                             Case eDataTransferField.RL_RP
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("RL20010"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("RL20010"), "")) & ", ")
                             Case eDataTransferField.RL_SL
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("RL20011"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("RL20011"), "")) & ", ")
                             Case eDataTransferField.RL_SN
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("RL20012"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("RL20012"), "")) & ", ")
                             Case eDataTransferField.RL_ST
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("RL20013"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("RL20013"), "")) & ", ")
                             Case eDataTransferField.RL_SH
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("RL20014"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("RL20014"), "")) & ", ")
                             Case eDataTransferField.RL_TH
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("RL20015"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("RL20015"), "")) & ", ")
                             Case eDataTransferField.RL_DL
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("RL20016"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("RL20016"), "")) & ", ")
                             Case eDataTransferField.RL_BE
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("RL20017"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("RL20017"), "")) & ", ")
                             Case eDataTransferField.SystemCode
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("SystemCode"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("SystemCode"), "")) & ", ")
                             Case eDataTransferField.Art_Kuerzel
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Art_Kuerzel"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Art_Kuerzel"), "")) & ", ")
                             Case eDataTransferField.ID_Gruppe
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("ID_Gruppe"), 0), False) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("ID_Gruppe"), 0), False) & ", ")
                             Case eDataTransferField.Artengruppe
                                 ' The buffer is shared across rows, so it is cleared before
                                 ' each use.
                                 AttributFieldText.Clear()
-                                AttributFieldText.Append(clsGlobalFunctions.NZ(oDataRow.Item("Gruppe_wiss"), "").trim())
+                                AttributFieldText.Append(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Gruppe_wiss"), "").trim())
                                 ' The two group names are joined only if they differ after
                                 ' trimming and ignoring case. For example, "Aves" and "Vögel"
                                 ' give "Aves / Vögel", while "Aves" and "aves" give "Aves".
-                                If clsGlobalFunctions.NZ(oDataRow.Item("Gruppe"), "").ToString.Trim.ToLower <> clsGlobalFunctions.NZ(oDataRow.Item("Gruppe_wiss"), "").ToString.Trim.ToLower Then
-                                    AttributFieldText.Append(" / " & clsGlobalFunctions.NZ(oDataRow.Item("Gruppe"), "").Trim())
+                                If Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Gruppe"), "").ToString.Trim.ToLower <> Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Gruppe_wiss"), "").ToString.Trim.ToLower Then
+                                    AttributFieldText.Append(" / " & Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Gruppe"), "").Trim())
                                 End If
 
                                 ' The combined text is cut to its first 255 characters before
                                 ' formatting.
                                 If AttributFieldText.Length > 255 Then
-                                    strCommand.Append(clsGlobalFunctions.FormatValue(AttributFieldText.ToString.Substring(0, 255), True) & ", ")
+                                    strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(AttributFieldText.ToString.Substring(0, 255), True) & ", ")
                                 Else
-                                    strCommand.Append(clsGlobalFunctions.FormatValue(AttributFieldText.ToString, True) & ", ")
+                                    strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(AttributFieldText.ToString, True) & ", ")
                                 End If
                             Case eDataTransferField.Gewaesser
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Gewaesser"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Gewaesser"), "")) & ", ")
                             Case eDataTransferField.ID_Kastentyp
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("ID_Kastentyp"), 0), False) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("ID_Kastentyp"), 0), False) & ", ")
                             Case eDataTransferField.Kastentyp
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Kastentyp"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Kastentyp"), "")) & ", ")
                             Case eDataTransferField.ID_Landschaftstyp
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("ID_Landschaftstyp"), 0), False) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("ID_Landschaftstyp"), 0), False) & ", ")
                             Case eDataTransferField.Landschaftstyp
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Landschaftstyp"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Landschaftstyp"), "")) & ", ")
                             Case eDataTransferField.ID_Gewaessertyp
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("ID_Gewaessertyp"), 0), False) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("ID_Gewaessertyp"), 0), False) & ", ")
                             Case eDataTransferField.Flag_Schutzwuerdigkeit
                                 ' This flag is written as 1 or 0 for every database, with null
                                 ' counting as 0. Flag_Basisort instead uses FormatBoolean per
                                 ' DBMS.
-                                strCommand.Append(IIf(clsGlobalFunctions.NZ(oDataRow.Item("Flag_Schutzwuerdigkeit"), 0), "1", "0") & ", ")
+                                strCommand.Append(IIf(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Flag_Schutzwuerdigkeit"), 0), "1", "0") & ", ")
                             Case eDataTransferField.Gewaessertyp
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Gewaessertyp"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Gewaessertyp"), "")) & ", ")
                             Case eDataTransferField.Nummer
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Nummer"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Nummer"), "")) & ", ")
                             Case eDataTransferField.Kastennummer
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Kastennummer"), 0), False) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Kastennummer"), 0), False) & ", ")
                             Case eDataTransferField.Synonyme
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Synonyme"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Synonyme"), "")) & ", ")
                             Case eDataTransferField.ID_Naturraum
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("ID_Naturraum"), 0), False) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("ID_Naturraum"), 0), False) & ", ")
                             Case eDataTransferField.Naturraum
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Naturraum"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Naturraum"), "")) & ", ")
                             Case eDataTransferField.ID_Einzugsgebiet
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("ID_Einzugsgebiet"), 0), False) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("ID_Einzugsgebiet"), 0), False) & ", ")
                             Case eDataTransferField.Einzugsgebiet
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Einzugsgebiet"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Einzugsgebiet"), "")) & ", ")
                             Case eDataTransferField.GUID_Paechter
-                                strCommand.Append(clsGlobalFunctions.FormatGUID(clsGlobalFunctions.NZ(oDataRow.Item("GUID_Paechter"), "").ToString, oDBMS, ",") & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatGUID(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("GUID_Paechter"), "").ToString, oDBMS, ",") & ", ")
                             Case eDataTransferField.Paechter
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Paechter"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Paechter"), "")) & ", ")
                             Case eDataTransferField.GUID_Eigentuemer
-                                strCommand.Append(clsGlobalFunctions.FormatGUID(clsGlobalFunctions.NZ(oDataRow.Item("GUID_Eigentuemer"), "").ToString, oDBMS, ",") & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatGUID(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("GUID_Eigentuemer"), "").ToString, oDBMS, ",") & ", ")
                             Case eDataTransferField.Eigentuemer
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Eigentuemer"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Eigentuemer"), "")) & ", ")
                             Case eDataTransferField.GUID_Bearbeiter
-                                strCommand.Append(clsGlobalFunctions.FormatGUID(clsGlobalFunctions.NZ(oDataRow.Item("GUID_Bearbeiter"), "").ToString, oDBMS, ",") & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatGUID(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("GUID_Bearbeiter"), "").ToString, oDBMS, ",") & ", ")
                             Case eDataTransferField.Bearbeiter
-                                strCommand.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(oDataRow.Item("Bearbeiter"), "")) & ", ")
+                                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatValue(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Bearbeiter"), "")) & ", ")
                         End Select
                     End If
                 Next
@@ -442,7 +442,7 @@ Partial Public Class clsDatenTransfer
                 ' st_geomfromtext with the target EPSG as SRID.
                 If HasGeometryField Then
                     Select Case oDBMS
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             ' An empty point means the row had no usable coordinates, so GEOM
                             ' is NULL.
                             If strPoint.Trim = "" Then
@@ -452,7 +452,7 @@ Partial Public Class clsDatenTransfer
                                 ' into points so the WKT can be parsed.
                                 strCommand.Append("SDO_UTIL.FROM_WKTGEOMETRY('" & strPoint.Replace(",", ".") & "'), ")
                             End If
-                        Case eDBMS.PostgreSQL
+                        Case eDBMS.ePostGreSQL
                             If strPoint.Trim = "" Then
                                 strCommand.Append("NULL" & ", ")
                             Else
@@ -464,11 +464,11 @@ Partial Public Class clsDatenTransfer
                 End If
 
                 ' Date_Changed closes the tuple and gets no trailing comma.
-                strCommand.Append(clsGlobalFunctions.FormatDate(clsGlobalFunctions.NZ(oDataRow.Item("Date_Changed"), ""), Connection))
+                strCommand.Append(Standard.Components.clsGlobalFunctions.FormatDate(Standard.Components.clsGlobalFunctions.NZ(oDataRow.Item("Date_Changed"), ""), Connection))
                 strCommand.Append(") ")
 
                 Select Case oDBMS
-                    Case eDBMS.PostgreSQL
+                    Case eDBMS.ePostGreSQL
                         ' PostgreSQL sends each row as its own INSERT as soon as the row is
                         ' built.
                         strInsert = "INSERT INTO " & Schema & TableName & " " & strFields.ToString & strCommand.ToString
@@ -482,7 +482,7 @@ Partial Public Class clsDatenTransfer
                             Return False
                         End If
 
-                    Case eDBMS.Oracle
+                    Case eDBMS.eOracle
                         ' Oracle rows are collected into INSERT ALL batches.
                         Count = Count + 1
                         ' A batch is sent once it holds 101 rows. For example, 250 new rows go
@@ -504,7 +504,7 @@ Partial Public Class clsDatenTransfer
             Next
 
             Select Case oDBMS
-                Case eDBMS.SQLServer
+                Case eDBMS.eSQLServer
                     ' SQL Server sends all new rows of the table in one statement, which
                     ' succeeds only if it reports more than zero affected rows.
                     strInsert = "INSERT INTO " & Schema & TableName & " " & strFields.ToString & strCommand.ToString
@@ -513,7 +513,7 @@ Partial Public Class clsDatenTransfer
                     Else
                         Return True
                     End If
-                Case eDBMS.Oracle
+                Case eDBMS.eOracle
                     ' This sends the Oracle rows left over from the last incomplete batch.
                     If strCommand.Length > 0 Then
                         strInsert = "INSERT ALL " & strCommand.ToString & "SELECT 1 FROM DUAL"
@@ -527,7 +527,7 @@ Partial Public Class clsDatenTransfer
                         ' or because every row was skipped.
                         Return True
                     End If
-                Case eDBMS.PostgreSQL
+                Case eDBMS.ePostGreSQL
                     ' PostgreSQL rows were already executed one by one inside the loop.
                     Return True
                 Case Else

@@ -40,9 +40,9 @@ Partial Public Class clsDatenTransfer
         ' "POINTS_" on Oracle, so the X index becomes Idx_points_X. For any other DBMS the key
         ' stays empty and index names carry no table name, e.g. Idx_X.
         Select Case oDBMS
-            Case Enums.eDBMS.Oracle
+            Case Enums.eDBMS.eOracle
                 GIS_Key = Me.TableName.Trim.ToUpper & "_"
-            Case Enums.eDBMS.PostgreSQL
+            Case Enums.eDBMS.ePostGreSQL
                 GIS_Key = Me.TableName.Trim.ToLower & "_"
         End Select
 
@@ -67,9 +67,9 @@ Partial Public Class clsDatenTransfer
             SQL.Append("EPSG " & Application.NetObjects.Access.GetSQLDataType(Enums.eBasisDataTypes.[Integer], oDBMS, "", 255, False, 5, 0) & ", ")
             SQL.Append("Date_Changed " & Application.NetObjects.Access.GetSQLDataType(Enums.eBasisDataTypes.DateAndTime, oDBMS, "", 255, False, 18, 8))
             Select Case oDBMS
-                Case Enums.eDBMS.MSSQL
+                Case Enums.eDBMS.eSQLServer
                     SQL.Append(" PRIMARY KEY (GUID_Daten))")
-                Case Enums.eDBMS.PostgreSQL, Enums.eDBMS.Oracle
+                Case Enums.eDBMS.ePostGreSQL, Enums.eDBMS.eOracle
                     SQL.Append(", PRIMARY KEY (GUID_Daten))")
             End Select
             Application.NetObjects.Access.Execute(Connection, SQL.ToString, CommandTimeOut, Nothing, True)
@@ -340,7 +340,7 @@ Partial Public Class clsDatenTransfer
             ' fail, so it is dropped first.
             Select Case Application.NetObjects.Access.DBMS(Me.Connection)
 
-                Case Enums.eDBMS.PostgreSQL
+                Case Enums.eDBMS.ePostGreSQL
 
                     SQL.Clear()
                     SQL.Append("DROP INDEX IF EXISTS Idx_" & GIS_Key & "Date_Changed_ID_Daten")
@@ -360,7 +360,7 @@ Partial Public Class clsDatenTransfer
         ' logs nor rechecks. MSSQL gets no GEOM column.
         Select Case oDBMS
 
-            Case Enums.eDBMS.PostgreSQL
+            Case Enums.eDBMS.ePostGreSQL
 
                 If Not Application.NetObjects.Access.ExistField(Me.Connection,
                                                                 sTablename,
@@ -403,7 +403,7 @@ Partial Public Class clsDatenTransfer
 
                 End If
 
-            Case Enums.eDBMS.Oracle
+            Case Enums.eDBMS.eOracle
 
                 If Not Application.NetObjects.Access.ExistField(Me.Connection,
                                                                 sTablename,

@@ -309,7 +309,7 @@ Public Class clsDatenbankherkunft
                         ' Oracle and PostgreSQL compare text case-sensitively, so both sides
                         ' are uppercased. The other systems compare according to their own
                         ' collation.
-                        Case eDBMS.Oracle, eDBMS.PostGreSQL
+                        Case eDBMS.eOracle, eDBMS.ePostGreSQL
                             If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "ID_Datenbankherkunft", "tblDatenbankherkunft", "LTRIM(RTRIM(UPPER(Datenbankherkunft)))=UPPER(" & FormatValue(_DBHerkunft.Trim, True, True, "", _App.Database.DBMS, False, False, False) & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True) > 0 Then
                                 tmpCanStore = False
                                 _CanStoreErrors.Add("Die angegebene Datenbankherkunft ist bereits vorhanden.")
@@ -325,7 +325,7 @@ Public Class clsDatenbankherkunft
                     'existierender Datensatz, aber schon eine Datenbankherkunft übernommen -> das heißt, es könnte eine Änderung auftreten. Ist die Datenbankherkunft anders? Dann schauen, ob nicht die neu eingefügte schon vorhanden ist.
                     If tmpOldDBHerkunft.ToLower <> _DBHerkunft.ToLower Then
                         Select Case _App.Database.DBMS
-                            Case eDBMS.Oracle, eDBMS.PostGreSQL
+                            Case eDBMS.eOracle, eDBMS.ePostGreSQL
                                 If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "ID_Datenbankherkunft", "tblDatenbankherkunft", "LTRIM(RTRIM(UPPER(Datenbankherkunft)))=UPPER(" & FormatValue(_DBHerkunft.Trim, True, True, "", _App.Database.DBMS, False, False, False) & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True) > 0 Then
                                     tmpCanStore = False
                                     _CanStoreErrors.Add("Die angegebene Datenbankherkunft ist bereits vorhanden.")
@@ -375,7 +375,7 @@ Public Class clsDatenbankherkunft
             ' OracleUpdateCLOB_Add, keyed by GUID. The column itself then gets only the first
             ' 4000 characters. The queue is run after a successful statement and cleared after
             ' a failed one.
-            Case eDBMS.Oracle
+            Case eDBMS.eOracle
                 _App.NetObjects.Functions.OracleUpdateCLOB_DoWork(_App.Database.OLEDBConnection, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
                 If DBBemerkung.Length > 4000 Then
                     _App.NetObjects.Functions.OracleUpdateCLOB_Add("tblDatenbankherkunft", "Bemerkung", DBBemerkung, "GUID_Datenbankherkunft" & "=" & FormatGUID(_GUID_DBHerkunft, _App.Database.OLEDBConnection, ",", True))
@@ -416,13 +416,13 @@ Public Class clsDatenbankherkunft
         If _App.NetObjects.Query.ExecuteNonQuery > 0 Then
             _HasChanges = False
             Select Case _App.Database.DBMS
-                Case eDBMS.Oracle
+                Case eDBMS.eOracle
                     _App.NetObjects.Functions.OracleUpdateCLOB_DoWork(_App.Database.OLEDBConnection, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
             End Select
             Return True
         Else
             Select Case _App.Database.DBMS
-                Case eDBMS.Oracle
+                Case eDBMS.eOracle
                     _App.NetObjects.Functions.OracleUpdateCLOB_Clear()
             End Select
             Return False

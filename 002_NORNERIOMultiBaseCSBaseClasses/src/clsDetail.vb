@@ -236,7 +236,7 @@ Public Class clsDetail
                                     ' LIKE against tblUserRefList. This lookup has no ID_UF
                                     ' condition.
                                     Select Case Me.Application.Database.DBMS
-                                        Case Enums.eDBMS.MSSQL2016, Enums.eDBMS.MSSQL
+                                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServer
                                             ID_URefx = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "LTRIM(RTRIM(UPPER(ItemValue))) LIKE UPPER(" & FormatValue(value.Trim, True, True, "", Application.Database.DBMS, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction), 0)
                                         Case Else
                                             ID_URefx = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "LTRIM(RTRIM(ItemValue)) LIKE " & FormatValue(value.Trim, True, True, "", Application.Database.DBMS, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction), 0)
@@ -304,7 +304,7 @@ Public Class clsDetail
                     Select Case Application.Database.DBMS
                         ' On SQL Server the UserItem match is trimmed and case-insensitive. Other
                         ' DBMS compare the trimmed text as stored.
-                        Case Enums.eDBMS.MSSQL, Enums.eDBMS.MSSQL2016
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServer
                             If Application.NetObjects.Access.DCount(Application.Database.OLEDBConnection, "*", "tblDetails", "GUID_Details NOT IN (" & FormatGUID(_GUID_Detail, Application.Database.OLEDBConnection, ",", True) & ") AND GUID_Daten=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(_GUID_Daten, Application.Database.OLEDBConnection, ",", True) & " AND LTRIM(RTRIM(UPPER(UserItem)))=UPPER(" & FormatValue(_UserItem.Trim, True, True, "", Application.Database.DBMS, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction) > 0 Then
                                 Application.NetObjects.Access.Execute(Application.Database.OLEDBConnection, "DELETE FROM tblDetails WHERE GUID_Details NOT IN (" & FormatGUID(_GUID_Detail, Application.Database.OLEDBConnection, ",", True) & ") AND GUID_Daten=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(_GUID_Daten, Application.Database.OLEDBConnection, ",", True) & " AND LTRIM(RTRIM(UPPER(UserItem)))=UPPER(" & FormatValue(_UserItem.Trim, True, True, "", Application.Database.DBMS, False, False, False) & ")", Application.Database.CommandTimeOut,
                                                               Application.Database.OLEDBTransaction)
@@ -317,7 +317,7 @@ Public Class clsDetail
                     End Select
                 Else
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.MSSQL, Enums.eDBMS.MSSQL2016
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServer
                             If Application.NetObjects.Access.DCount(Application.Database.OLEDBConnection, "*", "tblDetails", "GUID_Details NOT IN (" & FormatGUID(_GUID_Detail, Application.Database.OLEDBConnection, ",", True) & ") AND GUID_Daten=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(_GUID_Daten, Application.Database.OLEDBConnection, ",", True) & " AND ID_UF=" & _ID_UF, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction) > 0 Then
                                 Application.NetObjects.Access.Execute(Application.Database.OLEDBConnection, "DELETE FROM tblDetails WHERE GUID_Details NOT IN (" & FormatGUID(_GUID_Detail, Application.Database.OLEDBConnection, ",", True) & ") AND GUID_Daten=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(_GUID_Daten, Application.Database.OLEDBConnection, ",", True) & " AND ID_UF=" & _ID_UF, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction)
                             End If
@@ -390,7 +390,7 @@ Public Class clsDetail
             _ID_Kategorie = ID_Kategorie
             _GUID_Daten = FormatGUID_Std(GUID_Daten)
             Select Case Me.Application.Database.DBMS
-                Case Enums.eDBMS.MSSQL, Enums.eDBMS.MSSQL2016
+                Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServer
                     _GUID_Detail = NZ(Me.Application.NetObjects.Access.ExecuteScalar(Me.Application.Database.OLEDBConnection, "SELECT GUID_Details AS GUID_Details FROM tblDetails WHERE GUID_Daten=" & FormatGUID(_GUID_Daten, Me.Application.Database.OLEDBConnection, ",", True) & " AND RTRIM(LTRIM(UPPER(UserItem)))=UPPER(" & FormatValue(UserItem.Trim, True, True, "", Me.Application.Database.DBMS, False, False, False) & ")", Me.Application.Database.CommandTimeOut, Me.Application.Database.OLEDBTransaction), "").ToString
                 Case Else
                     _GUID_Detail = NZ(Me.Application.NetObjects.Access.ExecuteScalar(Me.Application.Database.OLEDBConnection, "SELECT GUID_Details AS GUID_Details FROM tblDetails WHERE GUID_Daten=" & FormatGUID(_GUID_Daten, Me.Application.Database.OLEDBConnection, ",", True) & " AND RTRIM(LTRIM(UserItem))=" & FormatValue(UserItem.Trim, True, True, "", Me.Application.Database.DBMS, False, False, False) & "", Me.Application.Database.CommandTimeOut, Me.Application.Database.OLEDBTransaction), "").ToString
@@ -452,7 +452,7 @@ Public Class clsDetail
         If _GUID_Detail = "" Then
             If _UserItem.Trim <> "" Then
                 Select Case Application.Database.DBMS
-                    Case Enums.eDBMS.MSSQL, Enums.eDBMS.MSSQL2016
+                    Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServer
                         FoundGUID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Details", "tblDetails", "GUID_Daten=" & FormatGUID(_GUID_Daten, Application.Database.OLEDBConnection, ",", True) & " AND RTRIM(LTRIM(UPPER(UserItem)))=UPPER(" & FormatValue(_UserItem.Trim, True, True, "", Application.Database.DBMS, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction), "").ToString
                     Case Else
                         FoundGUID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Details", "tblDetails", "GUID_Daten=" & FormatGUID(_GUID_Daten, Application.Database.OLEDBConnection, ",", True) & " AND RTRIM(LTRIM(UserItem))=" & FormatValue(_UserItem.Trim, True, True, "", Application.Database.DBMS, False, False, False) & "", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction), "").ToString
@@ -476,7 +476,7 @@ Public Class clsDetail
 
         If _GUID_Detail.Trim = "" Then Exit Sub
         Select Case Application.Database.DBMS
-            Case Enums.eDBMS.MSSQL, Enums.eDBMS.MSSQL2016
+            Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServer
                 DX = Application.NetObjects.Access.GetDataSet(Application.Database.OLEDBConnection, "SELECT * FROM tblDetails WHERE GUID_Details=" & FormatGUID(_GUID_Detail, Application.Database.OLEDBConnection, ",", True), Application.Database.CommandTimeOut, False, Application.Database.OLEDBTransaction, True)
             Case Else
                 DX = Application.NetObjects.Access.GetDataSet(Application.Database.OLEDBConnection, "SELECT * FROM tblDetails WHERE GUID_Details=" & FormatGUID(_GUID_Detail, Application.Database.OLEDBConnection, ",", True), Application.Database.CommandTimeOut, False, Application.Database.OLEDBTransaction, True)
@@ -516,7 +516,7 @@ Public Class clsDetail
             Return False
         End If
         Select Case Application.Database.DBMS
-            Case Enums.eDBMS.MSSQL, Enums.eDBMS.MSSQL2016
+            Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServer
                 If Application.NetObjects.Access.Execute(Application.Database.OLEDBConnection, "DELETE FROM tblDetails WHERE GUID_Details=" & FormatGUID(_GUID_Detail, Application.Database.OLEDBConnection, ",", True), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction) > 0 Then
                     Call UpdateChangeDateByGUID(Application, clsCloudTables.eCloudTables.tblDaten, _GUID_Daten)
                     Call ClearData(True)
@@ -554,14 +554,14 @@ Public Class clsDetail
         If Not GUID_Empty(_GUID_Detail) Then
             If _ID_UF > 0 Then
                 Select Case Application.Database.DBMS
-                    Case Enums.eDBMS.MSSQL, Enums.eDBMS.MSSQL2016
+                    Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServer
                         _GUID_Detail = FormatGUID_Std(NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Details", "tblDetails", "ID_UF=" & _ID_UF & " AND GUID_Daten=" & FormatGUID(_GUID_Daten, Application.Database.OLEDBConnection, ",", True), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction), "").ToString)
                     Case Else
                         _GUID_Detail = FormatGUID_Std(NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Details", "tblDetails", "ID_UF=" & _ID_UF & " AND GUID_Daten=" & FormatGUID(_GUID_Daten, Application.Database.OLEDBConnection, ",", True), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction), "").ToString)
                 End Select
             Else
                 Select Case Application.Database.DBMS
-                    Case Enums.eDBMS.MSSQL, Enums.eDBMS.MSSQL2016
+                    Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServer
                         _GUID_Detail = FormatGUID_Std(NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Details", "tblDetails", "RTRIM(LTRIM(UPPER(UserItem)))=UPPER(" & FormatValue(_UserItem.Trim, True, True, "", Application.Database.DBMS, False, False, False) & ") AND GUID_Daten=" & FormatGUID(_GUID_Daten, Application.Database.OLEDBConnection, ",", True), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction), "").ToString)
                     Case Else
                         _GUID_Detail = FormatGUID_Std(NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Details", "tblDetails", "RTRIM(LTRIM(UserItem))=" & FormatValue(_UserItem.Trim, True, True, "", Application.Database.DBMS, False, False, False) & " AND GUID_Daten=" & FormatGUID(_GUID_Daten, Application.Database.OLEDBConnection, ",", True), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction), "").ToString)
@@ -605,7 +605,7 @@ Public Class clsDetail
         End If
         Dim DCount As Integer
         Select Case Application.Database.DBMS
-            Case Enums.eDBMS.MSSQL, Enums.eDBMS.MSSQL2016
+            Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServer
                 DCount = Application.NetObjects.Access.DCount(Application.Database.OLEDBConnection, "*", "tblDetails", "GUID_Details=" & FormatGUID(_GUID_Detail, Application.Database.OLEDBConnection, ",", True), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction)
             Case Else
                 DCount = Application.NetObjects.Access.DCount(Application.Database.OLEDBConnection, "*", "tblDetails", "GUID_Details=" & FormatGUID(_GUID_Detail, Application.Database.OLEDBConnection, ",", True), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction)
@@ -645,7 +645,7 @@ Public Class clsDetail
                 sBuild.Append("UPDATE tblDetails SET ")
                 sBuild.Append("ID_UF=" & _ID_UF & ", UserItem=" & FormatValue(_UserItem) & ", Wert=" & FormatValue(_Wert) & ", GUID_Daten=" & FormatGUID(_GUID_Daten, Application.Database.OLEDBConnection, ",", True))
                 Select Case Application.Database.DBMS
-                    Case Enums.eDBMS.MSSQL, Enums.eDBMS.MSSQL2016
+                    Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServer
                         sBuild.Append(" WHERE GUID_Details=" & FormatGUID(_GUID_Detail, Application.Database.OLEDBConnection, ",", True))
                     Case Else
                         sBuild.Append(" WHERE GUID_Details=" & FormatGUID(_GUID_Detail, Application.Database.OLEDBConnection, ",", True))

@@ -51,22 +51,22 @@ Public Class clsDetailField
                                     ' SQL Server CE. Any other DBMS leaves sSQL empty and
                                     ' returns Nothing.
                                     sSQL = "SELECT DISTINCT(Wert) AS [ID],(Wert) AS [Wert] FROM tblDetails WHERE ID_UF=" & _ID_UF & " ORDER BY Wert"
-                                Case Enums.eDBMS.MySQLOleDB
+                                Case Enums.eDBMS.eMySQL
                                     sSQL = "SELECT DISTINCT(Wert) AS 'ID',(Wert) AS 'Wert' FROM tblDetails WHERE ID_UF=" & _ID_UF & " ORDER BY Wert"
-                                Case Enums.eDBMS.OracleOleDB
+                                Case Enums.eDBMS.eOracle
                                     sSQL = "SELECT DISTINCT(Wert) AS ""ID"",(Wert) AS ""Wert"" FROM tblDetails WHERE ID_UF=" & _ID_UF & " ORDER BY Wert"
-                                Case Enums.eDBMS.SQLServerCEOleDB
+                                Case Enums.eDBMS.eSQLServerCompact
                                     sSQL = "SELECT DISTINCT(Wert) AS ""ID"",(Wert) AS ""Wert"" FROM tblDetails WHERE ID_UF=" & _ID_UF & " ORDER BY Wert"
                             End Select
                         Case 11
                             Select Case Application.NetObjects.Access.DBMS(Application.Database.OLEDBConnection)
                                 Case Enums.eDBMS.MsOLEDB
                                     sSQL = "SELECT ID_URef AS [ID],ItemValue AS [Wert] FROM tblUserRefList WHERE ID_UF=" & _ID_UF & " AND Flag_Visible=1 ORDER BY ItemValue"
-                                Case Enums.eDBMS.MySQLOleDB
+                                Case Enums.eDBMS.eMySQL
                                     sSQL = "SELECT ID_URef AS 'ID',ItemValue AS 'Wert' FROM tblUserRefList WHERE ID_UF=" & _ID_UF & " AND Flag_Visible=1 ORDER BY ItemValue"
-                                Case Enums.eDBMS.OracleOleDB
+                                Case Enums.eDBMS.eOracle
                                     sSQL = "SELECT ID_URef AS ""ID"",ItemValue AS ""Wert"" FROM tblUserRefList WHERE ID_UF=" & _ID_UF & " AND Flag_Visible=1 ORDER BY ItemValue"
-                                Case Enums.eDBMS.SQLServerCEOleDB
+                                Case Enums.eDBMS.eSQLServerCompact
                                     sSQL = "SELECT ID_URef AS ""ID"",ItemValue AS ""Wert"" FROM tblUserRefList WHERE ID_UF=" & _ID_UF & " AND Flag_Visible=1 ORDER BY ItemValue"
                             End Select
                     End Select

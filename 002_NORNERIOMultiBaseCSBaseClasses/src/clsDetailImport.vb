@@ -123,7 +123,7 @@ Public Class clsDetailImport
                 Select Case Application.Database.DBMS
                     ' SQL Server and MySQL compare names case-insensitively through UPPER. Other
                     ' systems use plain equality.
-                    Case eDBMS.SQLServer, eDBMS.MySQL
+                    Case eDBMS.eSQLServer, eDBMS.eMySQL
                         ' Single quotes are doubled so the name stays one SQL string literal.
                         If Application.NetObjects.Access.DCount(Application.Database.OLEDBConnection, "*", "tblDetails", "GUID_Daten=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(_GUID_Daten, Application.Database.OLEDBConnection, ",") & " AND UPPER(UserItem)=UPPER('" & _UserItem.Replace("'", "''") & "')", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction) > 0 Then
                             ret = False

@@ -325,7 +325,7 @@ Public Class clsDetails
         If Me.HasLockedChilds Then Return False
 
         Select Case _App.Database.DBMS
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
                 If _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection,
                                                   "DELETE FROM tblDetails WHERE GUID_Daten=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(_GUID_Daten, _App.Database.OLEDBConnection, ",", True),
                                                   _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True) > 0 Then
@@ -466,11 +466,11 @@ Public Class clsDetails
         ' deleted. That includes free items without a tblUserFields row, since the outer join
         ' leaves their flag null.
         Select Case _App.Database.DBMS
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
                 lSQL.Append("AND NOT NVL(tblUserFields.Flag_Deleted,0) = 1")
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.PostgreSQL
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                 lSQL.Append("AND NOT COALESCE(tblUserFields.Flag_Deleted,0) = 1")
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLServer, NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess
                 lSQL.Append("AND NOT ISNULL(Flag_Deleted,0) = 1")
             Case Else
                 lSQL.Append("AND (tblUserFields.Flag_Deleted = 0 OR tblUserFields.Flag_Deleted IS NULL)")
@@ -478,7 +478,7 @@ Public Class clsDetails
 
         'Begin Fix Issue 250904
         Select Case _App.NetObjects.Access.DBMS(_App.Database.OLEDBConnection)
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLite
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLite
                 lSQL.Replace("LEFT OUTER JOIN", "LEFT JOIN")
             Case Else
 

@@ -136,7 +136,7 @@ Partial Public Class clsEnums
                             ' The text for federal states comes from
                             ' clsGlobalFunctions.GetBundeslandName, not from a Description
                             ' attribute. It is still subject to the empty-text check below.
-                            .Item(FieldName_Description) = clsGlobalFunctions.GetBundeslandName(CType(value, NORNERIO.Standard.BaseClasses.Enums.eBundeslaender))
+                            .Item(FieldName_Description) = NORNERIO.Standard.Components.clsGlobalFunctions.GetBundeslandName(CType(value, NORNERIO.Standard.BaseClasses.Enums.eBundeslaender))
                         Case eEnumDataTables.Korrekturtyp
                             .Item(FieldName_Description) = GetEnumDescription(CType(value, eKorrekturTyp))
                         Case eEnumDataTables.LageImFFHGebiet

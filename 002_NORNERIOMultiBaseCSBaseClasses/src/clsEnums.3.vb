@@ -289,12 +289,6 @@ Partial Public Class clsEnums
         WiederfundHistorie = 2
     End Enum
 
-    Public Enum eBatBaseSortModus
-        Beringungsdatum = 1
-        Erfassungsdatum = 2
-        Ringnummer = 3
-    End Enum
-
     ''' <summary>
     ''' Sommer_und_Winter is 0 and is therefore what an unassigned field means.
     ''' </summary>
@@ -474,6 +468,8 @@ Partial Public Class clsEnums
     End Enum
 
     Public Enum eConnectionType
+        ' Not chosen yet (clsApplication_Database_Background starts with it).
+        Unbekannt = 0
         File = 1
         UDLFile = 2
         ConnectionString = 3

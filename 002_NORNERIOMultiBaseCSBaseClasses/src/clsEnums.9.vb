@@ -22,21 +22,6 @@ Partial Class clsEnums
         NP = 6      'Präsenz nicht bestätigt
     End Enum
 
-    ''' <summary>
-    ''' Update_FFH_Bewertungen recalculates only types 1 to 3. Type 1 reads Wert_Long, and types
-    ''' 2 and 3 read Wert_Double, so the data type decides which stored column counts.
-    ''' </summary>
-    Public Enum eFFHDataType
-        Bewertung = 1   'Boolean → 0 (C), 1(A)
-        Bewertung_MinMax = 2    'Double → 0 - 100% -> 0 oder 1
-        ''' <summary>
-        ''' Stored as a fraction from 0 to 1. A value above 1 is read as a percentage and
-        ''' divided by 100, e.g. 45 becomes 0.45.
-        ''' </summary>
-        Bewertung_Prozentual = 3    'Double → 0 - 100%
-        Zahlenwert = 4  'Long ab Wert Grenze [tblFFHKBS][Grenze_A] (A) bis Wert Grenze [tblFFHKBS][Grenze_C] (C)
-    End Enum
-
     Public Enum eFFHKBSMainType
         Bewertung = 1 'KBS mit Bewertung
         Bewertung_Artikel5 = 2 'KBS mit Umsetzung Artikel5-Bericht

@@ -9,9 +9,4 @@ Partial Public Class clsEnums
     Erfassungsdatum = 3
   End Enum
 
-  Public Enum eBatBaseFilterModus
-    Beringungen = 1
-    Wiederfunde = 2
-    BeringungenUndWiederfunde = 3
-  End Enum
 End Class

@@ -274,7 +274,7 @@ Public Class clsExport
 
         Select Case _App.Database.DBMS
 
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
 
                 ' Called here before this record's large text is queued, and again below only
                 ' after the statement has changed at least one row.
@@ -343,7 +343,7 @@ Public Class clsExport
 
             Select Case _App.Database.DBMS
 
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
 
                     ' The queued large-text update targets the row by GUID_Export, so it has
                     ' to run after the insert or update has written that row.
@@ -357,7 +357,7 @@ Public Class clsExport
 
             Select Case _App.Database.DBMS
 
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
 
                     ' If no row was changed, the queued large text is dropped so it cannot be
                     ' applied later.

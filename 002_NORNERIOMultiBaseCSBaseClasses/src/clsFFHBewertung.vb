@@ -755,12 +755,12 @@ Public Class clsFFHBewertung
         strWert = _Wert.Trim
 
         Select Case _App.Database.DBMS
-            Case Enums.eDBMS.MS_Access
-            Case Enums.eDBMS.MySql
-            Case Enums.eDBMS.PostgresSQL
-            Case Enums.eDBMS.SQLite
-            Case Enums.eDBMS.MS_SQL_Server
-            Case Enums.eDBMS.Oracle
+            Case Enums.eDBMS.eAccess
+            Case Enums.eDBMS.eMySQL
+            Case Enums.eDBMS.ePostGreSQL
+            Case Enums.eDBMS.eSQLite
+            Case Enums.eDBMS.eSQLServer
+            Case Enums.eDBMS.eOracle
                 ' For Oracle, a Wert longer than 4000 characters is queued for a separate CLOB
                 ' update keyed by the GUID. The statement itself carries only the first 4000
                 ' characters.
@@ -786,10 +786,10 @@ Public Class clsFFHBewertung
             strSQL.Append(FormatGUID(_GUID_Bewertung, _App.Database.OLEDBConnection, ",", True) & "," & _ID_Bewertung & ",")
             strSQL.Append(_ID_Art & "," & _ID_KBS & "," & FormatGUID(_GUID_Ort, _App.Database.OLEDBConnection, ",", True) & "," & Jahr_Bewertung & ",")
             strSQL.Append(FormatGUID(_GUID_Beobachter, _App.Database.OLEDBConnection, ",", True) & ",")
-            strSQL.Append(FormatGUID(_GUID_User, _App.Database.OLEDBConnection, ",", True) & "," & FormatGUID(_GUID_Import, _App.Database.OLEDBConnection, ",", True) & "," & FormatValue(_Bewertung, False, True, "0", Enums.eDBMS.MS_Access, False, False, False) & "," & FormatValue(strWert.Trim, True, True, "", Enums.eDBMS.MS_Access, False, False, False) & ",")
+            strSQL.Append(FormatGUID(_GUID_User, _App.Database.OLEDBConnection, ",", True) & "," & FormatGUID(_GUID_Import, _App.Database.OLEDBConnection, ",", True) & "," & FormatValue(_Bewertung, False, True, "0", Enums.eDBMS.eAccess, False, False, False) & "," & FormatValue(strWert.Trim, True, True, "", Enums.eDBMS.eAccess, False, False, False) & ",")
             strSQL.Append(FormatBoolean(_Flag_Service, _App.Database.OLEDBConnection) & "," & strNow & "," & strNow & "," & strNow & ",")
-            strSQL.Append(FormatValue(_Wert_Long, False, True, "", Enums.eDBMS.MS_Access, False, False, False) & "," & FormatValue(_Wert_Double, False, True, "", Enums.eDBMS.MS_Access, False, False, False) & "," & FormatValue(_Wert_String.Trim, True, True, "", Enums.eDBMS.MS_Access, False, False, False) & ",")
-            strSQL.Append(FormatValue(_Bewertung_Gutachterlich, False, True, "0", Enums.eDBMS.MS_Access, False, False, False) & "," & FormatValue(_Gutachterlich_Begruendung.Trim, True, True, "", Enums.eDBMS.MS_Access, False, False, False) & ",0")
+            strSQL.Append(FormatValue(_Wert_Long, False, True, "", Enums.eDBMS.eAccess, False, False, False) & "," & FormatValue(_Wert_Double, False, True, "", Enums.eDBMS.eAccess, False, False, False) & "," & FormatValue(_Wert_String.Trim, True, True, "", Enums.eDBMS.eAccess, False, False, False) & ",")
+            strSQL.Append(FormatValue(_Bewertung_Gutachterlich, False, True, "0", Enums.eDBMS.eAccess, False, False, False) & "," & FormatValue(_Gutachterlich_Begruendung.Trim, True, True, "", Enums.eDBMS.eAccess, False, False, False) & ",0")
             strSQL.Append(")")
 
             _App.NetObjects.Query.InitQuery(strSQL.ToString)
@@ -798,10 +798,10 @@ Public Class clsFFHBewertung
             strSQL.Append("ID_Art=" & _ID_Art & ",ID_KBS=" & _ID_KBS & ",GUID_Ort=" & FormatGUID(_GUID_Ort, _App.Database.OLEDBConnection, ",", True) & ",")
             strSQL.Append("Jahr=" & Jahr_Bewertung & ",Flag_Zeitraum=0,")
             strSQL.Append("GUID_Beobachter=" & FormatGUID(_GUID_Beobachter, _App.Database.OLEDBConnection, ",", True) & ",")
-            strSQL.Append("GUID_User=" & FormatGUID(_GUID_User, _App.Database.OLEDBConnection, ",", True) & ",GUID_Import=" & FormatGUID(_GUID_Import, _App.Database.OLEDBConnection, ",", True) & ",Bewertung=" & FormatValue(_Bewertung, False, True, "0", Enums.eDBMS.MS_Access, False, False, False) & ",")
-            strSQL.Append("Wert=" & FormatValue(strWert.Trim, True, True, "", Enums.eDBMS.MS_Access, False, False, False) & ",Flag_Service=" & FormatBoolean(_Flag_Service, _App.Database.OLEDBConnection) & ",")
-            strSQL.Append("Date_Changed=" & strNow & ",Wert_Long=" & FormatValue(_Wert_Long, False, True, "", Enums.eDBMS.MS_Access, False, False, False) & ",Wert_Double=" & FormatValue(_Wert_Double, False, True, "", Enums.eDBMS.MS_Access, False, False, False) & ",")
-            strSQL.Append("Wert_String=" & FormatValue(_Wert_String.Trim, True, True, "", Enums.eDBMS.MS_Access, False, False, False) & ",Bewertung_Gutachterlich=" & FormatValue(_Bewertung_Gutachterlich, False, True, "0", Enums.eDBMS.MS_Access, False, False, False) & ",Gutachterlich_Begruendung=" & FormatValue(_Gutachterlich_Begruendung.Trim, True, True, "", Enums.eDBMS.MS_Access, False, False, False))
+            strSQL.Append("GUID_User=" & FormatGUID(_GUID_User, _App.Database.OLEDBConnection, ",", True) & ",GUID_Import=" & FormatGUID(_GUID_Import, _App.Database.OLEDBConnection, ",", True) & ",Bewertung=" & FormatValue(_Bewertung, False, True, "0", Enums.eDBMS.eAccess, False, False, False) & ",")
+            strSQL.Append("Wert=" & FormatValue(strWert.Trim, True, True, "", Enums.eDBMS.eAccess, False, False, False) & ",Flag_Service=" & FormatBoolean(_Flag_Service, _App.Database.OLEDBConnection) & ",")
+            strSQL.Append("Date_Changed=" & strNow & ",Wert_Long=" & FormatValue(_Wert_Long, False, True, "", Enums.eDBMS.eAccess, False, False, False) & ",Wert_Double=" & FormatValue(_Wert_Double, False, True, "", Enums.eDBMS.eAccess, False, False, False) & ",")
+            strSQL.Append("Wert_String=" & FormatValue(_Wert_String.Trim, True, True, "", Enums.eDBMS.eAccess, False, False, False) & ",Bewertung_Gutachterlich=" & FormatValue(_Bewertung_Gutachterlich, False, True, "0", Enums.eDBMS.eAccess, False, False, False) & ",Gutachterlich_Begruendung=" & FormatValue(_Gutachterlich_Begruendung.Trim, True, True, "", Enums.eDBMS.eAccess, False, False, False))
             strSQL.Append(" WHERE GUID_Bewertung=" & FormatGUID(_GUID_Bewertung, _App.Database.OLEDBConnection, ",", True))
 
             _App.NetObjects.Query.InitQuery(strSQL.ToString)
@@ -810,12 +810,12 @@ Public Class clsFFHBewertung
         ' Success means the insert or update touched at least one row.
         If _App.NetObjects.Query.ExecuteNonQuery > 0 Then
             Select Case _App.Database.DBMS
-                Case Enums.eDBMS.MS_Access
-                Case Enums.eDBMS.MySql
-                Case Enums.eDBMS.PostgresSQL
-                Case Enums.eDBMS.SQLite
-                Case Enums.eDBMS.MS_SQL_Server
-                Case Enums.eDBMS.Oracle
+                Case Enums.eDBMS.eAccess
+                Case Enums.eDBMS.eMySQL
+                Case Enums.eDBMS.ePostGreSQL
+                Case Enums.eDBMS.eSQLite
+                Case Enums.eDBMS.eSQLServer
+                Case Enums.eDBMS.eOracle
                     ' The queued CLOB update runs only now, when a row with this GUID exists.
                     _App.NetObjects.Functions.OracleUpdateCLOB_DoWork(_App.Database.OLEDBConnection, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
             End Select
@@ -828,12 +828,12 @@ Public Class clsFFHBewertung
             Return True
         Else
             Select Case _App.Database.DBMS
-                Case Enums.eDBMS.MS_Access
-                Case Enums.eDBMS.MySql
-                Case Enums.eDBMS.PostgresSQL
-                Case Enums.eDBMS.SQLite
-                Case Enums.eDBMS.MS_SQL_Server
-                Case Enums.eDBMS.Oracle
+                Case Enums.eDBMS.eAccess
+                Case Enums.eDBMS.eMySQL
+                Case Enums.eDBMS.ePostGreSQL
+                Case Enums.eDBMS.eSQLite
+                Case Enums.eDBMS.eSQLServer
+                Case Enums.eDBMS.eOracle
                     ' If nothing was written, the queued CLOB update is dropped.
                     _App.NetObjects.Functions.OracleUpdateCLOB_Clear()
             End Select

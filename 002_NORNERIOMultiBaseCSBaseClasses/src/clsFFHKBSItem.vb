@@ -50,13 +50,13 @@ Public Class clsFFHKBSItem
             ' Bund is returned only when its flag is set and the criterion has a mapping.
             ' Otherwise the system's own state is used if it is flagged, with Bund as the
             ' fallback.
-            If _Flags(eBundeslaender.Bund) = True And ID_Mapping > 0 Then
-                Return eBundeslaender.Bund
+            If _Flags(eBundeslaender.Deutschland) = True And ID_Mapping > 0 Then
+                Return eBundeslaender.Deutschland
             Else
                 If _Flags(_App.System.Bundesland) Then
                     Return _App.System.Bundesland
                 Else
-                    Return eBundeslaender.Bund
+                    Return eBundeslaender.Deutschland
                 End If
             End If
         End Get

@@ -778,7 +778,7 @@ Public Class clsFFHLRTBewertung
         If _GUID_Bewertung = "" Then _GUID_Bewertung = FormatGUID_Std(Guid.NewGuid.ToString)
         Dim Wert_toStore As String = _Wert.Trim
         Select Case _App.Database.DBMS
-            Case Enums.eDBMS.Oracle_NET
+            Case Enums.eDBMS.eOracle
                 _App.NetObjects.Functions.OracleUpdateCLOB_DoWork(_App.Database.OLEDBConnection, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
                 ' On Oracle, a Wert over 4000 characters is registered in full with
                 ' OracleUpdateCLOB_Add. The insert or update receives only the first 4000
@@ -829,7 +829,7 @@ Public Class clsFFHLRTBewertung
         If _App.NetObjects.Query.ExecuteNonQuery > 0 Then
 
             Select Case _App.Database.DBMS
-                Case Enums.eDBMS.Oracle_NET
+                Case Enums.eDBMS.eOracle
                     _App.NetObjects.Functions.OracleUpdateCLOB_DoWork(_App.Database.OLEDBConnection, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
             End Select
             ' Copies the observer and change date to every assessment with the same LRT, site
@@ -843,7 +843,7 @@ Public Class clsFFHLRTBewertung
             Return True
         Else
             Select Case _App.Database.DBMS
-                Case Enums.eDBMS.Oracle_NET
+                Case Enums.eDBMS.eOracle
                     _App.NetObjects.Functions.OracleUpdateCLOB_Clear()
             End Select
             Return False

@@ -244,16 +244,16 @@ Public Class clsFFHLRTMonitoringOrt
                 ID_KBSLRTs.Append(_App.NetObjects.Functions.GetIDKBSLRT(clsEnums.eKBSLRTGruppe.Gesamtbewertung_Jahr))
 
                 Select Case _App.Database.DBMS
-                    Case eDBMS.Oracle
+                    Case eDBMS.eOracle
                         ' On Oracle both sides are upper-cased, so the GUID comparison ignores
                         ' case.
                         cmdText = "SELECT GUID_Bewertung AS GUID_Bewertung, Bewertung AS Bewertung, Bewertung_Gutachterlich AS Bewertung_Gutachterlich, Wert AS Wert, GUID_User AS GUID_User, Jahr AS Jahr, ID_KBSLRT AS ID_KBSLRT " & _
                             "FROM tblFFHLRTBewertung " & _
-                            "WHERE UPPER(GUID_Ort)=" & clsGlobalFunctions.FormatGUID(_GUIDOrt, _App.Database.OLEDBConnection, ",", True).ToUpper & " AND ID_LRT=" & _ID_LRT & " AND ID_KBSLRT IN (" & ID_KBSLRTs.ToString & ")"
+                            "WHERE UPPER(GUID_Ort)=" & Standard.Components.clsGlobalFunctions.FormatGUID(_GUIDOrt, _App.Database.OLEDBConnection, ",", True).ToUpper & " AND ID_LRT=" & _ID_LRT & " AND ID_KBSLRT IN (" & ID_KBSLRTs.ToString & ")"
                     Case Else
                         cmdText = "SELECT GUID_Bewertung AS GUID_Bewertung, Bewertung AS Bewertung, Bewertung_Gutachterlich AS Bewertung_Gutachterlich, Wert AS Wert, GUID_User AS GUID_User, Jahr AS Jahr, ID_KBSLRT AS ID_KBSLRT " & _
                             "FROM tblFFHLRTBewertung " & _
-                            "WHERE GUID_Ort=" & clsGlobalFunctions.FormatGUID(_GUIDOrt, _App.Database.OLEDBConnection, ",", True) & " AND ID_LRT=" & _ID_LRT & " AND ID_KBSLRT IN (" & ID_KBSLRTs.ToString & ")"
+                            "WHERE GUID_Ort=" & Standard.Components.clsGlobalFunctions.FormatGUID(_GUIDOrt, _App.Database.OLEDBConnection, ",", True) & " AND ID_LRT=" & _ID_LRT & " AND ID_KBSLRT IN (" & ID_KBSLRTs.ToString & ")"
                 End Select
 
                 _Standardbewertungen = _App.Database.GetDataset(cmdText).Tables(0)
@@ -278,11 +278,11 @@ Public Class clsFFHLRTMonitoringOrt
                 Else
                     With FFHStandardBewertung
                         ' Null database values become 0 or "" through NZ.
-                        .Bewertung_Auto = CInt(clsGlobalFunctions.NZ(Rows(0)("Bewertung"), 0))
-                        .Bewertung_Gutachterlich = CInt(clsGlobalFunctions.NZ(Rows(0)("Bewertung_Gutachterlich"), 0))
-                        .GUID_Bewertung = CStr(clsGlobalFunctions.NZ(Rows(0)("GUID_Bewertung").ToString, ""))
-                        .Wert = CStr(clsGlobalFunctions.NZ(Rows(0)("Wert"), ""))
-                        .GUID_User = CStr(clsGlobalFunctions.NZ(Rows(0)("GUID_User").ToString, ""))
+                        .Bewertung_Auto = CInt(Standard.Components.clsGlobalFunctions.NZ(Rows(0)("Bewertung"), 0))
+                        .Bewertung_Gutachterlich = CInt(Standard.Components.clsGlobalFunctions.NZ(Rows(0)("Bewertung_Gutachterlich"), 0))
+                        .GUID_Bewertung = CStr(Standard.Components.clsGlobalFunctions.NZ(Rows(0)("GUID_Bewertung").ToString, ""))
+                        .Wert = CStr(Standard.Components.clsGlobalFunctions.NZ(Rows(0)("Wert"), ""))
+                        .GUID_User = CStr(Standard.Components.clsGlobalFunctions.NZ(Rows(0)("GUID_User").ToString, ""))
                     End With
                     Return FFHStandardBewertung
 

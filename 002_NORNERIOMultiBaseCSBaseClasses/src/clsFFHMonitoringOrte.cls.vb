@@ -76,7 +76,7 @@ Public Class clsFFHMonitoringOrt
                 AllGUIDs = _GUIDOrt
             End If
             Select Case _App.Database.DBMS
-                Case Standard.BaseClasses.Enums.eDBMS.SQLServer
+                Case Standard.BaseClasses.Enums.eDBMS.eSQLServer
                     ' Both DBMS branches send the same query.
                     Anz = clsGlobalFunctions.NZ(_App.NetObjects.Access.ExecuteScalar(_App.Database.OLEDBConnection, "SELECT COUNT(*) AS Anzahl FROM tblDaten WHERE Jahr=" & Jahr & " AND ID_Art=" & _ID_Art & " AND GUID_Ort IN (" & clsGlobalFunctions.FormatGUID(AllGUIDs, _App.Database.OLEDBConnection, ",", True) & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0)
                 Case Else
@@ -100,7 +100,7 @@ Public Class clsFFHMonitoringOrt
                 AllGUIDs = _GUIDOrt
             End If
             Select Case _App.Database.DBMS
-                Case Standard.BaseClasses.Enums.eDBMS.SQLServer
+                Case Standard.BaseClasses.Enums.eDBMS.eSQLServer
                     ' Only the SQL Server branch upper-cases the GUID list before formatting
                     ' it.
                     Anz = clsGlobalFunctions.NZ(_App.NetObjects.Access.ExecuteScalar(_App.Database.OLEDBConnection, "SELECT MAX(ID_Wertigkeit) FROM tblDaten INNER JOIN tblReproduktion ON tblDaten.ID_Reproduktion=tblReproduktion.ID_Reproduktion WHERE Jahr=" & Jahr & " AND ID_Art=" & _ID_Art & " AND GUID_Ort IN (" & clsGlobalFunctions.FormatGUID(AllGUIDs.ToUpper, _App.Database.OLEDBConnection, ",", True) & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0)
@@ -187,7 +187,7 @@ Public Class clsFFHMonitoringOrt
                 all.Append(_App.NetObjects.Functions.GetIDKBS(clsEnums.eKBSGruppe.Gesamtbewertung_Zustand_Population) & ",")
                 all.Append(_App.NetObjects.Functions.GetIDKBS(clsEnums.eKBSGruppe.Gesamtbewertung_Jahr))
                 Select Case _App.Database.DBMS
-                    Case Standard.BaseClasses.Enums.eDBMS.SQLServer
+                    Case Standard.BaseClasses.Enums.eDBMS.eSQLServer
                         ' On SQL Server both sides are upper-cased, so the GUID match does not
                         ' depend on letter case.
                         qString = "SELECT GUID_Bewertung AS GUID_Bewertung, Bewertung AS Bewertung, Bewertung_Gutachterlich AS Bewertung_Gutachterlich, Wert AS Wert, GUID_User AS GUID_User, Jahr AS Jahr, ID_KBS AS ID_KBS FROM tblFFHBewertung WHERE UPPER(GUID_Ort)=" & clsGlobalFunctions.FormatGUID(_GUIDOrt, _App.Database.OLEDBConnection, ",", True).ToUpper & " AND ID_Art=" & _ID_Art & " AND ID_KBS IN (" & all.ToString & ") AND Flag_Zeitraum=0"

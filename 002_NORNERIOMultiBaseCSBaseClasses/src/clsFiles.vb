@@ -103,14 +103,14 @@ Public Class clsFiles
 	Default Public ReadOnly Property ContainsParent(ByVal GUID_Parent As String) As String
 		Get
 			If _GUIDs_Parent.Count = 0 Then Return False
-			Return _GUIDs_Parent.Contains(clsGlobalFunctions.FormatGUID_Std(GUID_Parent))
+			Return _GUIDs_Parent.Contains(Standard.Components.clsGlobalFunctions.FormatGUID_Std(GUID_Parent))
 		End Get
 	End Property
 
 	Public ReadOnly Property ContainsFile(ByVal GUID_File As String) As String
 		Get
 			If GUIDs_File.Count = 0 Then Return False
-			Return GUIDs_File.Contains(clsGlobalFunctions.FormatGUID_Std(GUID_File))
+			Return GUIDs_File.Contains(Standard.Components.clsGlobalFunctions.FormatGUID_Std(GUID_File))
 		End Get
 	End Property
 
@@ -119,7 +119,7 @@ Public Class clsFiles
 			' Returns "" when Index is not below the number of parents.
 			If _GUIDs_Parent.Count <= Index Then Return ""
 
-			Return clsGlobalFunctions.FormatGUID_Std(_GUIDs_Parent(Index))
+			Return Standard.Components.clsGlobalFunctions.FormatGUID_Std(_GUIDs_Parent(Index))
 		End Get
 	End Property
 
@@ -147,7 +147,7 @@ Public Class clsFiles
 
 			' Check GUID & OLEDBConnection
 			' ============================
-			GUID_File = clsGlobalFunctions.FormatGUID_Std(GUIDs_File(Index))
+			GUID_File = Standard.Components.clsGlobalFunctions.FormatGUID_Std(GUIDs_File(Index))
 
 			If _File Is Nothing Then
 				_File = New clsFile(_App, clsGlobalFunctions.FormatGUID_Std(GUID_File))
@@ -155,7 +155,7 @@ Public Class clsFiles
 				' The cached file object is reused only when both its GUID and its database
 				' path match. Otherwise a new one is built, so a reference from an earlier
 				' call may no longer be the object returned now.
-				If clsGlobalFunctions.FormatGUID_Std(_File.GUID_File) <> clsGlobalFunctions.FormatGUID_Std(GUID_File) Or _App.Database.DataBasePath <> _File.Application.Database.DataBasePath Then
+				If Standard.Components.clsGlobalFunctions.FormatGUID_Std(_File.GUID_File) <> Standard.Components.clsGlobalFunctions.FormatGUID_Std(GUID_File) Or _App.Database.DataBasePath <> _File.Application.Database.DataBasePath Then
 					_File = New clsFile(_App, clsGlobalFunctions.FormatGUID_Std(GUID_File))
 				End If
 			End If
@@ -204,9 +204,9 @@ Public Class clsFiles
 		Dim i As Integer = 0
 		For n As Integer = 0 To _GUIDs_Parent.Count - 1
 			If Filter.ToString = "" Then
-				Filter.Append(clsGlobalFunctions.FormatGUID(_GUIDs_Parent(n), _App.Database.OLEDBConnection, ",", True))
+				Filter.Append(Standard.Components.clsGlobalFunctions.FormatGUID(_GUIDs_Parent(n), _App.Database.OLEDBConnection, ",", True))
 			Else
-				Filter.Append("," & clsGlobalFunctions.FormatGUID(_GUIDs_Parent(n), _App.Database.OLEDBConnection, ",", True))
+				Filter.Append("," & Standard.Components.clsGlobalFunctions.FormatGUID(_GUIDs_Parent(n), _App.Database.OLEDBConnection, ",", True))
 			End If
 
 			i = i + 1
@@ -220,9 +220,9 @@ Public Class clsFiles
 				For Each ZeilenID As DataRow In ds.Tables(0).Rows
 					' Several parents can point to the same file, so GUIDs already in the list
 					' are skipped and each file appears once.
-					If _GUIDs_File.Contains(clsGlobalFunctions.FormatGUID_Std(clsGlobalFunctions.NZ(ZeilenID.Item("GUID_File"), "").ToString)) Then Continue For
+					If _GUIDs_File.Contains(Standard.Components.clsGlobalFunctions.FormatGUID_Std(Standard.Components.clsGlobalFunctions.NZ(ZeilenID.Item("GUID_File"), "").ToString)) Then Continue For
 
-					_GUIDs_File.Add(clsGlobalFunctions.FormatGUID_Std(clsGlobalFunctions.NZ(ZeilenID.Item("GUID_File"), "").ToString))
+					_GUIDs_File.Add(Standard.Components.clsGlobalFunctions.FormatGUID_Std(Standard.Components.clsGlobalFunctions.NZ(ZeilenID.Item("GUID_File"), "").ToString))
 				Next
 
 				i = 0
@@ -240,12 +240,12 @@ Public Class clsFiles
 			' This returns early only when the single stored parent already matches, which
 			' keeps the loaded file list. Any other case replaces all parents with this one
 			' and invalidates the files.
-			If _GUIDs_Parent.Contains(clsGlobalFunctions.FormatGUID_Std(GUID_Parent)) = True Then Return True
+			If _GUIDs_Parent.Contains(Standard.Components.clsGlobalFunctions.FormatGUID_Std(GUID_Parent)) = True Then Return True
 		End If
 		' ===============================
 
 		_GUIDs_Parent.Clear()
-		_GUIDs_Parent.Add(clsGlobalFunctions.FormatGUID_Std(GUID_Parent))
+		_GUIDs_Parent.Add(Standard.Components.clsGlobalFunctions.FormatGUID_Std(GUID_Parent))
 
 		_GUIDs_File = Nothing
 		Return True
@@ -256,17 +256,17 @@ Public Class clsFiles
 
 		' Abbruch, wenn Element vorhanden
 		' ===============================
-		If GUIDs_File.Contains(clsGlobalFunctions.FormatGUID_Std(GUID_File)) Then Return True	'Das gewünschte Dokument ist bereits vorhanden
+		If GUIDs_File.Contains(Standard.Components.clsGlobalFunctions.FormatGUID_Std(GUID_File)) Then Return True	'Das gewünschte Dokument ist bereits vorhanden
 		' ===============================
 
-		GUIDs_File.Add(clsGlobalFunctions.FormatGUID_Std(GUID_File))
+		GUIDs_File.Add(Standard.Components.clsGlobalFunctions.FormatGUID_Std(GUID_File))
 		Return True
 	End Function
 
 	Public Function Add_GUID_Parent(ByVal GUID_Parent As String) As Boolean
 		If GUID_Parent.Trim = "" Then Return False
 
-		If _GUIDs_Parent.Contains(clsGlobalFunctions.FormatGUID_Std(GUID_Parent)) = False Then _GUIDs_Parent.Add(clsGlobalFunctions.FormatGUID_Std(GUID_Parent))
+		If _GUIDs_Parent.Contains(Standard.Components.clsGlobalFunctions.FormatGUID_Std(GUID_Parent)) = False Then _GUIDs_Parent.Add(Standard.Components.clsGlobalFunctions.FormatGUID_Std(GUID_Parent))
 
 		_GUIDs_File = Nothing
 		Return True
@@ -503,7 +503,7 @@ Public Class clsFiles
 				' In MBCS mode entries use the standard GUID form plus extension. Otherwise
 				' they use the stored file name.
 				If IsMBCSExport = True Then
-					entry = New ZipEntry(clsGlobalFunctions.FormatGUID_Std(File_best.GUID_File) & File_best.FileExtension)
+					entry = New ZipEntry(Standard.Components.clsGlobalFunctions.FormatGUID_Std(File_best.GUID_File) & File_best.FileExtension)
 				Else
 					entry = New ZipEntry(File_best.FileName)
 				End If

@@ -386,9 +386,9 @@ Public Class clsFilesWeb
 			Dim oFilesDataset = _App.NetObjects.Access.GetDataSet(Me.Connection_DataBase, "SELECT GUID_File AS GUID_File, FileExtension AS FileExtension, FileName AS FileName FROM tblFiles")
 
 			For Each drFile As DataRow In oFilesDataset.Tables(0).Rows
-				sGUID_File_Formatted = clsGlobalFunctions.FormatGUID_Std(clsGlobalFunctions.NZ(drFile("GUID_File"), "").ToString())
-				sFileName = CType(clsGlobalFunctions.NZ(drFile("FileName"), ""), String)
-				sFileExtension = CType(clsGlobalFunctions.NZ(drFile("FileExtension"), ""), String)
+				sGUID_File_Formatted = Standard.Components.clsGlobalFunctions.FormatGUID_Std(Standard.Components.clsGlobalFunctions.NZ(drFile("GUID_File"), "").ToString())
+				sFileName = CType(Standard.Components.clsGlobalFunctions.NZ(drFile("FileName"), ""), String)
+				sFileExtension = CType(Standard.Components.clsGlobalFunctions.NZ(drFile("FileExtension"), ""), String)
 				sFilePath = sPicturePath & sGUID_File_Formatted & sFileExtension
 
 				'Datei ist nicht auf Festplatte vorhanden, also den Speicher in der Liste zum bulk-download vormerken
@@ -433,7 +433,7 @@ Public Class clsFilesWeb
 
 				sFilePath = sPicturePath & oDownload_Files.Keys(i)
 				sGUID_File_Formatted = Path.GetFileNameWithoutExtension(sFilePath)
-				sGUID_File_Formatted = clsGlobalFunctions.FormatGUID_Std(sGUID_File_Formatted)
+				sGUID_File_Formatted = Standard.Components.clsGlobalFunctions.FormatGUID_Std(sGUID_File_Formatted)
 				sFileName = oDownload_Files(oDownload_Files.Keys(i))
 
 				oSizeRow = oSizeTable.NewRow
@@ -455,12 +455,12 @@ Public Class clsFilesWeb
 						For Each dr As DataRow In oSizeFilesDataset.Tables(0).Rows
 							' A size below 1 means the server has no usable copy, so the file
 							' never reaches oVergleichFiles and is not downloaded.
-							If clsGlobalFunctions.NZ(dr("FileSize"), 0) < 1 Then
+							If Standard.Components.clsGlobalFunctions.NZ(dr("FileSize"), 0) < 1 Then
 								Continue For
 							Else
 								' Add throws if the server returns the same GUID twice, which
 								' ends the pass in the outer Catch.
-								oVergleichFiles.Add(clsGlobalFunctions.FormatGUID_Std(clsGlobalFunctions.NZ(dr("GUID_File"), "").ToString()), CInt(clsGlobalFunctions.NZ(dr("FileSize"), 0)))
+								oVergleichFiles.Add(Standard.Components.clsGlobalFunctions.FormatGUID_Std(Standard.Components.clsGlobalFunctions.NZ(dr("GUID_File"), "").ToString()), CInt(Standard.Components.clsGlobalFunctions.NZ(dr("FileSize"), 0)))
 							End If
 						Next
 					End If
@@ -490,7 +490,7 @@ Public Class clsFilesWeb
 				For Each Download_File As String In oDownload_Files.Keys
 
 					sGUID_File_Formatted = Path.GetFileNameWithoutExtension(Download_File)
-					sGUID_File_Formatted = clsGlobalFunctions.FormatGUID_Std(sGUID_File_Formatted)
+					sGUID_File_Formatted = Standard.Components.clsGlobalFunctions.FormatGUID_Std(sGUID_File_Formatted)
 
 					If Not oVergleichFiles.ContainsKey(sGUID_File_Formatted) Then
 						'2ter Test
@@ -507,7 +507,7 @@ Public Class clsFilesWeb
 
 					sFileName = oDownload_Files(Download_File)
 					sFileExtension = Path.GetExtension(Download_File)
-					sFilePath = sPicturePath & clsGlobalFunctions.FormatGUID_Std(sGUID_File_Formatted) & sFileExtension
+					sFilePath = sPicturePath & Standard.Components.clsGlobalFunctions.FormatGUID_Std(sGUID_File_Formatted) & sFileExtension
 
 					'Download_Get_FileSize liefert eine Null zurück, wenn die Datei nicht vorhanden ist
 					iSize = oVergleichFiles(sGUID_File_Formatted)
@@ -687,11 +687,11 @@ Public Class clsFilesWeb
 			With Me._App
 				Select Case .Database.DBMS
 
-					Case eDBMS.Access
+					Case eDBMS.eAccess
 
-					Case eDBMS.PostgreSQL
+					Case eDBMS.ePostGreSQL
 
-					Case eDBMS.Oracle
+					Case eDBMS.eOracle
 
 						' The complete thumbnail goes to the CLOB helper, and only its first
 						' 4000 characters go into the UPDATE. The CLOB itself is written only
@@ -701,10 +701,10 @@ Public Class clsFilesWeb
 							sThumbnail = sThumbnail.Substring(0, 4000)
 						End If
 
-					Case eDBMS.MsSqlServer
+					Case eDBMS.eSQLServer
 
-					Case eDBMS.MySql
-					Case eDBMS.MariaDB
+					Case eDBMS.eMySQL
+					Case eDBMS.eMySQL
 
 				End Select
 			End With
@@ -763,18 +763,18 @@ Public Class clsFilesWeb
 				With Me._App
 					Select Case .Database.DBMS
 
-						Case eDBMS.Access
+						Case eDBMS.eAccess
 
-						Case eDBMS.PostgreSQL
+						Case eDBMS.ePostGreSQL
 
-						Case eDBMS.Oracle
+						Case eDBMS.eOracle
 
 							oFunc.OracleUpdateCLOB_DoWork(Me.Connection_DataBase)
 
-						Case eDBMS.MsSqlServer
+						Case eDBMS.eSQLServer
 
-						Case eDBMS.MySql
-						Case eDBMS.MariaDB
+						Case eDBMS.eMySQL
+						Case eDBMS.eMySQL
 
 					End Select
 				End With
@@ -860,7 +860,7 @@ Public Class clsFilesWeb
 					Continue For
 				Else
 					sGUID_File_Formatted = Path.GetFileNameWithoutExtension(sFilePath)
-					sGUID_File_Formatted = clsGlobalFunctions.FormatGUID_Std(sGUID_File_Formatted)
+					sGUID_File_Formatted = Standard.Components.clsGlobalFunctions.FormatGUID_Std(sGUID_File_Formatted)
 					iSiz = oFileContent.Length
 
 					'Datei schon vorhanden?
@@ -890,7 +890,7 @@ Public Class clsFilesWeb
 					' Parts are 262144 bytes (256 KiB). For 600000 bytes that gives parts of
 					' 262144, 262144 and 75712, so three calls. A file that fits in one part
 					' goes through Upload_File instead.
-					oContent = clsGlobalFunctions.SplitByteArray(oFileContent, 262144)
+					oContent = Standard.Components.clsGlobalFunctions.SplitByteArray(oFileContent, 262144)
 
 					If oContent.Count = 1 Then
 

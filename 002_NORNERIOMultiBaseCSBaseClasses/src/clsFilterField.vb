@@ -76,7 +76,7 @@ Public Class clsFilterField
                         Select Case Application.Database.DBMS
                             ' On PostgreSQL and MySQL both sides are wrapped in UPPER, so the
                             ' item name matches regardless of case there.
-                            Case Enums.eDBMS.PostgreSQL, Enums.eDBMS.MySQL
+                            Case Enums.eDBMS.ePostGreSQL, Enums.eDBMS.eMySQL
                                 ' Free-text details have no separate key, so each distinct
                                 ' value serves as both ID and Wert, and repeated entries
                                 ' collapse to one row.

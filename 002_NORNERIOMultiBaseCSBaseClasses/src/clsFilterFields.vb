@@ -454,7 +454,7 @@ Private Sub FillFilterFields(ByVal FilterType As eFilterType)
             ' Every other DBMS reads it from tblFilter and also offers the site mark from
             ' tblFilterOrte.
             Select Case _App.Database.DBMS
-                Case eDBMS.Access, eDBMS.GeodatabasePGDB
+                Case eDBMS.eAccess, eDBMS.GeodatabasePGDB
                     _FilterFields.Add(New clsFilterField With {.Application = _App, .FilterType = eFilterType.Beobachtungen_Standard, .FieldName = "tblDaten.Flag_Filter", .Caption = "Filtermarkierung", .DataType = eDataType.eBoolean})
                 Case Else
                     _FilterFields.Add(New clsFilterField With {.Application = _App, .FilterType = eFilterType.Beobachtungen_Standard, .FieldName = "tblFilter.Flag_Filter", .Caption = "Filtermarkierung", .DataType = eDataType.eBoolean})
@@ -534,7 +534,7 @@ Private Sub FillFilterFields(ByVal FilterType As eFilterType)
             ' FieldName starting with "#between#" marks a range filter on the column after the
             ' marker, e.g. "#between#tblDaten.Jahr" for a range of years.
             Select Case _App.Database.DBMS
-                Case eDBMS.SQLServer
+                Case eDBMS.eSQLServer
                     _FilterFields.Add(New clsFilterField With {.Application = _App, .FilterType = eFilterType.Beobachtungen_Standard, .FieldName = "#between#tblDaten.Jahr", .Caption = "Jahresbereich", .DataType = eDataType.eBetweenInteger})
                     _FilterFields.Add(New clsFilterField With {.Application = _App, .FilterType = eFilterType.Beobachtungen_Standard, .FieldName = "#between#tblDaten.Datum", .Caption = "Datumsbereich", .DataType = eDataType.eBetweenDate})
                     _FilterFields.Add(New clsFilterField With {.Application = _App, .FilterType = eFilterType.Beobachtungen_Standard, .FieldName = "#between#tblDaten.Date_Create", .Caption = "Datumsbereich (Erstellungsdatum)", .DataType = eDataType.eBetweenDate})
@@ -543,7 +543,7 @@ Private Sub FillFilterFields(ByVal FilterType As eFilterType)
                     _FilterFields.Add(New clsFilterField With {.Application = _App, .FilterType = eFilterType.Beobachtungen_Standard, .FieldName = "tblDaten.ID_Nachweissicherheit", .Caption = "Nachweissicherheit", .DataType = eDataType.eAuswahlID, .DatasetType = eComboDatasetTyp.Nachweissicherheit})
                     _FilterFields.Add(New clsFilterField With {.Application = _App, .FilterType = eFilterType.Beobachtungen_Standard, .FieldName = "tblDatenZusatz.ID_Nachweissicherheit_Erst", .Caption = "Nachweissicherheit (Erstbewertung)", .DataType = eDataType.eAuswahlID, .DatasetType = eComboDatasetTyp.Nachweissicherheit})
                     _FilterFields.Add(New clsFilterField With {.Application = _App, .FilterType = eFilterType.Beobachtungen_Standard, .FieldName = "tblDaten.ID_GenauigkeitAnzahl", .Caption = "Genauigkeit (Anzahl)", .DataType = eDataType.eAuswahlID, .DatasetType = eComboDatasetTyp.GenauigkeitAnzahl})
-                Case eDBMS.MySQL
+                Case eDBMS.eMySQL
                     _FilterFields.Add(New clsFilterField With {.Application = _App, .FilterType = eFilterType.Beobachtungen_Standard, .FieldName = "#between#tblDaten.Jahr", .Caption = "Jahresbereich", .DataType = eDataType.eBetweenInteger})
                     _FilterFields.Add(New clsFilterField With {.Application = _App, .FilterType = eFilterType.Beobachtungen_Standard, .FieldName = "#between#tblDaten.Datum", .Caption = "Datumsbereich", .DataType = eDataType.eBetweenDate})
                     _FilterFields.Add(New clsFilterField With {.Application = _App, .FilterType = eFilterType.Beobachtungen_Standard, .FieldName = "#between#tblDaten.Date_Create", .Caption = "Datumsbereich (Erstellungsdatum)", .DataType = eDataType.eBetweenDate})
@@ -552,7 +552,7 @@ Private Sub FillFilterFields(ByVal FilterType As eFilterType)
                     _FilterFields.Add(New clsFilterField With {.Application = _App, .FilterType = eFilterType.Beobachtungen_Standard, .FieldName = "tblDaten.ID_Nachweissicherheit", .Caption = "Nachweissicherheit", .DataType = eDataType.eAuswahlID, .DatasetType = eComboDatasetTyp.Nachweissicherheit})
                     _FilterFields.Add(New clsFilterField With {.Application = _App, .FilterType = eFilterType.Beobachtungen_Standard, .FieldName = "tblDatenZusatz.ID_Nachweissicherheit_Erst", .Caption = "Nachweissicherheit (Erstbewertung)", .DataType = eDataType.eAuswahlID, .DatasetType = eComboDatasetTyp.Nachweissicherheit})
                     _FilterFields.Add(New clsFilterField With {.Application = _App, .FilterType = eFilterType.Beobachtungen_Standard, .FieldName = "tblDaten.ID_GenauigkeitAnzahl", .Caption = "Genauigkeit (Anzahl)", .DataType = eDataType.eAuswahlID, .DatasetType = eComboDatasetTyp.GenauigkeitAnzahl})
-                Case eDBMS.PostgreSQL
+                Case eDBMS.ePostGreSQL
                     _FilterFields.Add(New clsFilterField With {.Application = _App, .FilterType = eFilterType.Beobachtungen_Standard, .FieldName = "#between#tblDaten.Jahr", .Caption = "Jahresbereich", .DataType = eDataType.eBetweenInteger})
                     _FilterFields.Add(New clsFilterField With {.Application = _App, .FilterType = eFilterType.Beobachtungen_Standard, .FieldName = "#between#tblDaten.Datum", .Caption = "Datumsbereich", .DataType = eDataType.eBetweenDate})
                     _FilterFields.Add(New clsFilterField With {.Application = _App, .FilterType = eFilterType.Beobachtungen_Standard, .FieldName = "#between#tblDaten.Date_Create", .Caption = "Datumsbereich (Erstellungsdatum)", .DataType = eDataType.eBetweenDate})
@@ -664,7 +664,7 @@ Private Sub FillFilterFields(ByVal FilterType As eFilterType)
             ' Access and personal geodatabases get no filter-mark entry for sites. The empty
             ' Case keeps them out of Case Else.
             Select Case _App.Database.DBMS
-                Case eDBMS.Access, eDBMS.GeodatabasePGDB
+                Case eDBMS.eAccess, eDBMS.GeodatabasePGDB
                 Case Else
                     _FilterFields.Add(New clsFilterField With {.Application = _App, .FilterType = eFilterType.Orte_Standard, .FieldName = "tblFilterOrte.Flag_Filter", .Caption = "Filtermarkierung", .DataType = eDataType.eBoolean})
             End Select

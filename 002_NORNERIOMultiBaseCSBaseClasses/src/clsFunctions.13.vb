@@ -569,7 +569,7 @@ Partial Public Class clsFunctions
         ' rows of Application.Database.FilterTable instead.
         Select Case Application.NetObjects.Access.DBMS(Application.Database.OLEDBConnection)
 
-            Case eDBMS.MySQL, eDBMS.MSSQL_Client
+            Case eDBMS.eMySQL, eDBMS.eSQLServer
                 Application.NetObjects.Access.UpdateFieldValue(Application.Database.OLEDBConnection, "tblDaten", "Flag_Filter", "0", "Flag_Filter=1", 5000, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, Nothing, True)
             Case Else
                 Application.NetObjects.Access.DeleteRows(Application.Database.OLEDBConnection, Application.Database.FilterTable, "", 1000, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, Nothing, False, True, True)

@@ -464,7 +464,7 @@ Partial Public Class clsFunctions
         If GUID_Empty(GUID_Export) = True Then Exit Sub
 
         Select Case Application.Database.DBMS
-            Case eDBMS.SQLServer, eDBMS.PostgreSQL
+            Case eDBMS.eSQLServer, eDBMS.ePostGreSQL
                 dt = Application.NetObjects.Access.GetEmptyDataTable(Application.Database.OLEDBConnection,
                                                                      "tblExporteMapping",
                                                                      Application.Database.CommandTimeOut,
@@ -486,7 +486,7 @@ Partial Public Class clsFunctions
                 ' The bulk insert is chosen by the connection's actual type, which the casts
                 ' below require.
                 Select Case DBMS(Application.Database.OLEDBConnection)
-                    Case eDBMS.SQLServer
+                    Case eDBMS.eSQLServer
                         Application.NetObjects.Access.SQLBulkInsert(CType(Application.Database.OLEDBConnection, SqlClient.SqlConnection),
                                                                     "tblExporteMapping",
                                                                     dt,
@@ -494,13 +494,13 @@ Partial Public Class clsFunctions
                                                                     CType(Application.Database.OLEDBTransaction, SqlClient.SqlTransaction),
                                                                     0,
                                                                     True)
-                    Case eDBMS.PostgreSQL
+                    Case eDBMS.ePostGreSQL
                         Application.NetObjects.Access.PostgreSQLBulkInsert(CType(Application.Database.OLEDBConnection, Npgsql.NpgsqlConnection),
                                                                            "tblExporteMapping",
                                                                            dt,
                                                                            True)
                 End Select
-            Case eDBMS.Oracle
+            Case eDBMS.eOracle
                 sSQL = New StringBuilder
                 ' Oracle's INSERT ALL writes all rows in one statement and needs a closing
                 ' SELECT, which FROM DUAL provides.
@@ -511,9 +511,9 @@ Partial Public Class clsFunctions
                     sSQL.Append("(GUID_ExportMapping,GUID_Export,GUID_Daten) VALUES ")
                     ' Each row gets a new mapping GUID, while the export GUID is the same for
                     ' all rows.
-                    sSQL.Append("(" & FormatGUID(System.Guid.NewGuid.ToString, eDBMS.Oracle, ",", True) & ",")
-                    sSQL.Append(FormatGUID(GUID_Export, eDBMS.Oracle, ",", True) & ",")
-                    sSQL.Append(FormatGUID(oGUIDs(i), eDBMS.Oracle, ",", True) & ")")
+                    sSQL.Append("(" & FormatGUID(System.Guid.NewGuid.ToString, eDBMS.eOracle, ",", True) & ",")
+                    sSQL.Append(FormatGUID(GUID_Export, eDBMS.eOracle, ",", True) & ",")
+                    sSQL.Append(FormatGUID(oGUIDs(i), eDBMS.eOracle, ",", True) & ")")
                 Next
                 sSQL.Append("SELECT 1 FROM DUAL")
                 Application.NetObjects.Access.Execute(Application.Database.OLEDBConnection,

@@ -27,7 +27,7 @@ Partial Public Class clsFunctions
         _DataTable_Fields = New DataTable
 
         Select Case Application.Database.DBMS
-            Case Enums.eDBMS.Access
+            Case Enums.eDBMS.eAccess
                 Dim _DataTable_DBFields As DataTable
                 Dim NewRow As DataRow
 
@@ -66,7 +66,7 @@ Partial Public Class clsFunctions
 
                 If _DataTable_DBFields IsNot Nothing Then _DataTable_DBFields.Dispose()
 
-            Case Enums.eDBMS.SQL_Server
+            Case Enums.eDBMS.eSQLServer
                 Dim _DataTable_DBFields As DataTable
                 Dim NewRow As DataRow
 
@@ -99,7 +99,7 @@ Partial Public Class clsFunctions
 
                 If _DataTable_DBFields IsNot Nothing Then _DataTable_DBFields.Dispose()
 
-            Case Enums.eDBMS.PostgreSQL
+            Case Enums.eDBMS.ePostGreSQL
                 Dim ds As DataSet
                 Dim NewRow As DataRow
                 Dim SQL As String
@@ -137,7 +137,7 @@ Partial Public Class clsFunctions
                 If ds IsNot Nothing Then ds.Dispose()
                 ds = Nothing
 
-            Case Enums.eDBMS.OracleODP
+            Case Enums.eDBMS.eOracle
                 Dim ds As DataSet
                 Dim NewRow As DataRow
                 Dim SQL As String

@@ -323,7 +323,7 @@ Partial Public Class clsFunctions
     If Ortsbezeichnung.Trim() = "" Then Return False
 
     Select Case App.Database.DBMS
-      Case eDBMS.MicrosoftSQLServer, eDBMS.MicrosoftSQLServerCE
+      Case eDBMS.eSQLServer, eDBMS.eSQLServerCompact
         ' On SQL Server both sides are upper-cased, so the match ignores case whatever the column
         ' collation is.
         If App.NetObjects.Access.DCount(App.Database.OLEDBConnection, "*", "tblGeometrie", "UPPER(Ortsbezeichnung) LIKE UPPER('" & Ortsbezeichnung.Trim.Replace("'", "''") & "')", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, False) > 0 Then Return True

@@ -47,11 +47,11 @@ Partial Public Class clsFunctions
 
         For Each oFeature As DotSpatial.Data.Feature In oFeatureSet.Features
             Select Case oDBMS
-                Case eDBMS.MySQL
+                Case eDBMS.eMySQL
                     If sInsert.Length > 0 Then
                         sInsert.Append(",")
                     End If
-                Case eDBMS.Oracle
+                Case eDBMS.eOracle
                     sInsert.Append("INTO " & SchemaName & TableName & " " & sFieldNames.ToString & " ")
             End Select
             sInsert.Append("(")
@@ -62,7 +62,7 @@ Partial Public Class clsFunctions
                     Case eBasisDataTypes.Zahl
                         sInsert.Append(NZ(oFeature.DataRow.Item(PrimaryKeyFieldName), 0).ToString & ", ")
                     Case Else
-                        sInsert.Append(FormatValue(NZ(oFeature.DataRow.Item(PrimaryKeyFieldName), "").ToString(), True, True, "", eDBMS.SQLServer, False, False, False) & ", ")
+                        sInsert.Append(FormatValue(NZ(oFeature.DataRow.Item(PrimaryKeyFieldName), "").ToString(), True, True, "", eDBMS.eSQLServer, False, False, False) & ", ")
                 End Select
             End If
             For Each oColumn As System.Data.DataColumn In oFeatureSet.DataTable.Columns
@@ -74,7 +74,7 @@ Partial Public Class clsFunctions
                     Case Else
                         If Application.NetObjects.Access.IsColumnNumeric(oColumn) Then
                             If IsNumber(oFeature.DataRow.Item(oColumn.ColumnName)) Then
-                                sInsert.Append(FormatValue(NZ(oFeature.DataRow.Item(oColumn.ColumnName), 0), False, True, "", eDBMS.SQLServer, False, False, False) & ", ")
+                                sInsert.Append(FormatValue(NZ(oFeature.DataRow.Item(oColumn.ColumnName), 0), False, True, "", eDBMS.eSQLServer, False, False, False) & ", ")
                             Else
                                 sInsert.Append("NULL, ")
                             End If
@@ -89,12 +89,12 @@ Partial Public Class clsFunctions
                         ElseIf Application.NetObjects.Access.IsColumnBoolean(oColumn, oDBMS) Then
                             Select Case NZ(oFeature.DataRow.Item(oColumn.ColumnName).ToString, "").ToString.Trim.ToLower
                                 Case "1", "true", "ja", "on"
-                                    sInsert.Append(FormatValue(1, False, True, "", eDBMS.SQLServer, False, False, False) & ", ")
+                                    sInsert.Append(FormatValue(1, False, True, "", eDBMS.eSQLServer, False, False, False) & ", ")
                                 Case Else
-                                    sInsert.Append(FormatValue(0, False, True, "", eDBMS.SQLServer, False, False, False) & ", ")
+                                    sInsert.Append(FormatValue(0, False, True, "", eDBMS.eSQLServer, False, False, False) & ", ")
                             End Select
                         Else
-                            sInsert.Append(FormatValue(NZ(oFeature.DataRow.Item(oColumn.ColumnName).ToString, ""), True, True, "", eDBMS.SQLServer, False, False, False) & ", ")
+                            sInsert.Append(FormatValue(NZ(oFeature.DataRow.Item(oColumn.ColumnName).ToString, ""), True, True, "", eDBMS.eSQLServer, False, False, False) & ", ")
                         End If
                 End Select
             Next
@@ -104,9 +104,9 @@ Partial Public Class clsFunctions
 
             If HasGeometryField Then
                 Select Case oDBMS
-                    Case eDBMS.Oracle
+                    Case eDBMS.eOracle
                         sInsert.Append("SDO_UTIL.FROM_WKTGEOMETRY('" & oGeometry.ToText.Replace(",", ".") & "'), ")
-                    Case eDBMS.PostgreSQL
+                    Case eDBMS.ePostGreSQL
                         sInsert.Append("st_geomfromtext('" & oGeometry.ToText.Replace(",", ".") & "', " & EPSG & "), ")
                 End Select
             End If
@@ -123,13 +123,13 @@ Partial Public Class clsFunctions
             sInsert.Append(EPSG)
             sInsert.Append(") ")
             Select Case oDBMS
-                Case eDBMS.PostgreSQL
+                Case eDBMS.ePostGreSQL
                     sSQL = "INSERT INTO " & SchemaName & TableName & " " & sFieldNames.ToString & sInsert.ToString
                     If Application.NetObjects.Access.Execute(oCnn, sSQL, Application.Database.CommandTimeOut, Nothing, False) < 0 Then
                         Return False
                     End If
                     sInsert.Clear()
-                Case eDBMS.Oracle
+                Case eDBMS.eOracle
                     RowCount += 1
                     If RowCount > 100 Then                                          ' oracle nur bis 100 rows auf einmal
                         sSQL = "INSERT ALL " & sInsert.ToString & "SELECT 1 FROM DUAL"
@@ -143,14 +143,14 @@ Partial Public Class clsFunctions
         Next
 
         Select Case oDBMS
-            Case eDBMS.MySQL
+            Case eDBMS.eMySQL
                 sSQL = "INSERT INTO " & SchemaName & TableName & " " & sFieldNames.ToString & sInsert.ToString
                 If Application.NetObjects.Access.Execute(oCnn, sSQL, Application.Database.CommandTimeOut, Nothing, False) > 0 Then
                     Return True
                 Else
                     Return False
                 End If
-            Case eDBMS.Oracle
+            Case eDBMS.eOracle
                 If sInsert.Length > 0 Then
                     sSQL = "INSERT ALL " & sInsert.ToString & "SELECT 1 FROM DUAL"
                     If Application.NetObjects.Access.Execute(oCnn, sSQL, Application.Database.CommandTimeOut, Nothing, False) > 0 Then
@@ -161,7 +161,7 @@ Partial Public Class clsFunctions
                 Else
                     Return True
                 End If
-            Case eDBMS.PostgreSQL
+            Case eDBMS.ePostGreSQL
                 Return True
             Case Else
                 Return False

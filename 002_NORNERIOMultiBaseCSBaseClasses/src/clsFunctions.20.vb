@@ -33,7 +33,7 @@ Partial Public Class clsFunctions
        If oBeobachtung.GUID_Daten.Trim = "" Then
          .Item("Wert") = ""
        Else
-         .Item("Wert") = clsGlobalFunctions.FormatGUID_Std(oBeobachtung.GUID_Daten)
+         .Item("Wert") = Standard.Components.clsGlobalFunctions.FormatGUID_Std(oBeobachtung.GUID_Daten)
        End If
      End With
      _DataTable_DetailData.Rows.Add(oDataRow)
@@ -42,7 +42,7 @@ Partial Public Class clsFunctions
      oDataRow = _DataTable_DetailData.NewRow
      With oDataRow
        .Item("Bezeichnung") = "Merkmal"
-       .Item("Wert") = clsGlobalFunctions.NZ(oBeobachtung.Merkmal, "")
+       .Item("Wert") = Standard.Components.clsGlobalFunctions.NZ(oBeobachtung.Merkmal, "")
      End With
      _DataTable_DetailData.Rows.Add(oDataRow)
 
@@ -53,10 +53,10 @@ Partial Public Class clsFunctions
        ' An empty origin GUID gives an empty value. Otherwise the origin's name is shown, or the
        ' formatted GUID when no name is stored.
        If oBeobachtung.GUID_Datenbankherkunft.Trim <> "" Then
-         If clsGlobalFunctions.NZ(oBeobachtung.Datenbankherkunft, "") = "" Then
-           .Item("Wert") = clsGlobalFunctions.FormatGUID_Std(oBeobachtung.GUID_Datenbankherkunft)
+         If Standard.Components.clsGlobalFunctions.NZ(oBeobachtung.Datenbankherkunft, "") = "" Then
+           .Item("Wert") = Standard.Components.clsGlobalFunctions.FormatGUID_Std(oBeobachtung.GUID_Datenbankherkunft)
          Else
-           .Item("Wert") = clsGlobalFunctions.NZ(oBeobachtung.Datenbankherkunft, "")
+           .Item("Wert") = Standard.Components.clsGlobalFunctions.NZ(oBeobachtung.Datenbankherkunft, "")
          End If
        Else
          .Item("Wert") = ""
@@ -68,7 +68,7 @@ Partial Public Class clsFunctions
      oDataRow = _DataTable_DetailData.NewRow
      With oDataRow
        .Item("Bezeichnung") = "Referenz-Nr"
-       .Item("Wert") = clsGlobalFunctions.NZ(oBeobachtung.ReferenzNr, "")
+       .Item("Wert") = Standard.Components.clsGlobalFunctions.NZ(oBeobachtung.ReferenzNr, "")
      End With
      _DataTable_DetailData.Rows.Add(oDataRow)
 
@@ -92,10 +92,10 @@ Partial Public Class clsFunctions
        If oBeobachtung.GUID_Creator.Trim <> "" Then
          ' The user's name is looked up in tblUser within the current transaction. If no name is
          ' found, the formatted GUID is shown instead.
-         sTypBez = clsGlobalFunctions.NZ(oBeobachtung.Application.NetObjects.Access.DLookup(oBeobachtung.Application.Database.OLEDBConnection, "UserName", "tblUser", "GUID_User" & _
-                                                                  "=" & clsGlobalFunctions.FormatGUID(oBeobachtung.GUID_Creator, oBeobachtung.Application.Database.OLEDBConnection, ",", True), oBeobachtung.Application.Database.CommandTimeOut, oBeobachtung.Application.Database.OLEDBTransaction, True), "")
+         sTypBez = Standard.Components.clsGlobalFunctions.NZ(oBeobachtung.Application.NetObjects.Access.DLookup(oBeobachtung.Application.Database.OLEDBConnection, "UserName", "tblUser", "GUID_User" & _
+                                                                  "=" & Standard.Components.clsGlobalFunctions.FormatGUID(oBeobachtung.GUID_Creator, oBeobachtung.Application.Database.OLEDBConnection, ",", True), oBeobachtung.Application.Database.CommandTimeOut, oBeobachtung.Application.Database.OLEDBTransaction, True), "")
          If sTypBez = "" Then
-           .Item("Wert") = clsGlobalFunctions.FormatGUID_Std(oBeobachtung.GUID_Creator)
+           .Item("Wert") = Standard.Components.clsGlobalFunctions.FormatGUID_Std(oBeobachtung.GUID_Creator)
          Else
            .Item("Wert") = sTypBez
          End If
@@ -111,10 +111,10 @@ Partial Public Class clsFunctions
        .Item("Bezeichnung") = "Besitzer"
        If oBeobachtung.GUID_User.Trim <> "" Then
          ' Same lookup and GUID fallback as for the creator, here for the owner.
-         sTypBez = clsGlobalFunctions.NZ(oBeobachtung.Application.NetObjects.Access.DLookup(oBeobachtung.Application.Database.OLEDBConnection, "UserName", "tblUser", "GUID_User" & _
-                                                                  "=" & clsGlobalFunctions.FormatGUID(oBeobachtung.GUID_User, oBeobachtung.Application.Database.OLEDBConnection, ",", True), oBeobachtung.Application.Database.CommandTimeOut, oBeobachtung.Application.Database.OLEDBTransaction, True), "")
+         sTypBez = Standard.Components.clsGlobalFunctions.NZ(oBeobachtung.Application.NetObjects.Access.DLookup(oBeobachtung.Application.Database.OLEDBConnection, "UserName", "tblUser", "GUID_User" & _
+                                                                  "=" & Standard.Components.clsGlobalFunctions.FormatGUID(oBeobachtung.GUID_User, oBeobachtung.Application.Database.OLEDBConnection, ",", True), oBeobachtung.Application.Database.CommandTimeOut, oBeobachtung.Application.Database.OLEDBTransaction, True), "")
          If sTypBez = "" Then
-           .Item("Wert") = clsGlobalFunctions.FormatGUID_Std(oBeobachtung.GUID_User)
+           .Item("Wert") = Standard.Components.clsGlobalFunctions.FormatGUID_Std(oBeobachtung.GUID_User)
          Else
            .Item("Wert") = sTypBez
          End If
@@ -131,7 +131,7 @@ Partial Public Class clsFunctions
        If oBeobachtung.GUID_Ort.Trim = "" Then
          .Item("Wert") = ""
        Else
-         .Item("Wert") = clsGlobalFunctions.FormatGUID_Std(oBeobachtung.GUID_Ort)
+         .Item("Wert") = Standard.Components.clsGlobalFunctions.FormatGUID_Std(oBeobachtung.GUID_Ort)
        End If
      End With
      _DataTable_DetailData.Rows.Add(oDataRow)
@@ -192,12 +192,12 @@ Partial Public Class clsFunctions
      End Select
 
      ' The state check runs only when a state is configured and the alert option is switched on.
-     If App.System.Bundesland <> clsGlobalFunctions.Bundeslaender.None Then
+     If App.System.Bundesland <> Standard.Components.clsGlobalFunctions.Bundeslaender.None Then
        If App.Optionen.Options.IsAlertBundeslandArten Then
          If Not A.Bundeslaender.Contains(App.System.Bundesland) Then
            ' Several warnings go into one dialog, one per line.
            If sMessage.Length > 0 Then sMessage.Append(vbNewLine)
-           sMessage.Append("Das von Ihnen gewählte Taxon ist im Bundesland " & clsGlobalFunctions.GetBundeslandName(App.System.Bundesland) & " nicht gültig.")
+           sMessage.Append("Das von Ihnen gewählte Taxon ist im Bundesland " & Standard.Components.clsGlobalFunctions.GetBundeslandName(App.System.Bundesland) & " nicht gültig.")
          End If
        End If
      End If
@@ -206,7 +206,7 @@ Partial Public Class clsFunctions
      If sMessage.Length > 0 Then
        With td
          .WindowTitle = App.Version.AppTitle
-         .MainInstruction = "Das ausgewählte Taxon ist in " & clsGlobalFunctions.GetBundeslandName(App.System.Bundesland) & " ungültig!"
+         .MainInstruction = "Das ausgewählte Taxon ist in " & Standard.Components.clsGlobalFunctions.GetBundeslandName(App.System.Bundesland) & " ungültig!"
          .MainInstruction = "Ungültiges Taxon!"
          .MainIcon = Microsoft.Samples.TaskDialogIcon.Warning
          .Content = sMessage.ToString

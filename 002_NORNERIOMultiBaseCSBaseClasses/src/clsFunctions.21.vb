@@ -49,7 +49,7 @@ Partial Public Class clsFunctions
     _DataTable_ArtData.Columns.Add("Wert", Type.GetType("System.String"))
 
     Select Case App.NetObjects.Access.DBMS(App.Database.OLEDBConnection)
-      Case eDBMS.Access
+      Case eDBMS.eAccess
         ' Access needs nested parentheses for several joins. There is one "(" per strClose used
         ' below, so adding or removing a join means changing both counts.
         strOpen = "(((("
@@ -76,7 +76,7 @@ Partial Public Class clsFunctions
     sSQL.Append("WHERE tblArten.ID_Art=" & ID_Art)
 
     Select Case App.NetObjects.Access.DBMS(App.Database.OLEDBConnection)
-      Case eDBMS.Access
+      Case eDBMS.eAccess
         ' The shared SQL is built with LEFT OUTER JOIN and only rewritten here for Access, so the
         ' string must keep that exact spelling.
         sSQL.Replace("LEFT OUTER JOIN", "LEFT JOIN")

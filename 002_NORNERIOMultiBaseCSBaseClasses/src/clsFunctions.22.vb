@@ -62,13 +62,13 @@ Partial Public Class clsFunctions
         ' A bound of 0 or NULL leaves that end of the year range open. For example, JahrVon
         ' 2010 and JahrBis 0 match for Jahr 2020, but not for Jahr 2005.
         Select Case App.Database.DBMS
-            Case eDBMS.Oracle
+            Case eDBMS.eOracle
                 sqlBuilder.Append(" AND (tblFFHLRTArten.JahrVon <= " & Jahr & " OR NVL(tblFFHLRTArten.JahrVon,0)=0)")
                 sqlBuilder.Append(" AND (tblFFHLRTArten.JahrBis >= " & Jahr & " OR NVL(tblFFHLRTArten.JahrBis,0)=0)")
-            Case eDBMS.PostgreSQL
+            Case eDBMS.ePostGreSQL
                 sqlBuilder.Append(" AND (tblFFHLRTArten.JahrVon <= " & Jahr & " OR COALESCE(tblFFHLRTArten.JahrVon,0)=0)")
                 sqlBuilder.Append(" AND (tblFFHLRTArten.JahrBis >= " & Jahr & " OR COALESCE(tblFFHLRTArten.JahrBis,0)=0)")
-            Case eDBMS.SQLServer
+            Case eDBMS.eSQLServer
                 sqlBuilder.Append(" AND (tblFFHLRTArten.JahrVon <= " & Jahr & " OR ISNULL(tblFFHLRTArten.JahrVon,0)=0)")
                 sqlBuilder.Append(" AND (tblFFHLRTArten.JahrBis >= " & Jahr & " OR ISNULL(tblFFHLRTArten.JahrBis,0)=0)")
             Case Else
@@ -115,7 +115,7 @@ Partial Public Class clsFunctions
 
         ' The whole-Germany value is replaced by MeckPomm, so the Flag_ column of that state
         ' decides the result.
-        If Bundesland = eBundeslaender.Deutschland_gesamt Then Bundesland = eBundeslaender.MeckPomm
+        If Bundesland = eBundeslaender.Deutschland Then Bundesland = eBundeslaender.Mecklenburg_Vorpommern
 
         sqlBuilder.Clear()
         sqlBuilder.Append("SELECT tblFFHLRTArten.ID_LRTArt AS ID_LRTArt ")
@@ -147,7 +147,7 @@ Partial Public Class clsFunctions
         If ID_LRTArtenliste = 0 Then Return Nothing
         If ID_LRT = 0 Then Return Nothing
 
-        If Bundesland = eBundeslaender.Deutschland_gesamt Then Bundesland = eBundeslaender.MeckPomm
+        If Bundesland = eBundeslaender.Deutschland Then Bundesland = eBundeslaender.Mecklenburg_Vorpommern
 
         Bezeichnung = App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.LRTArtenListe, CStr(ID_LRTArtenliste), clsEnums.eSprache.German)
 

@@ -32,7 +32,7 @@ Partial Public Class clsFunctions
         If SortByOrtsbezeichnung = True Then
 
             Select Case App.Database.DBMS
-                Case Enums.eDBMS.Oracle
+                Case Enums.eDBMS.eOracle
                     ' ID_AddIn_IN_SQL goes between the IN parentheses exactly as given. It
                     ' must already be a valid SQL list, for example 3,7,12. A blank or
                     ' whitespace-only value drops the add-in filter completely.
@@ -51,7 +51,7 @@ Partial Public Class clsFunctions
 
                 ' MySQL has no TOP, so the row limit is written as LIMIT 1 at the end, after
                 ' the ORDER BY.
-                Case Enums.eDBMS.MySQL
+                Case Enums.eDBMS.eMySQL
                     If ID_AddIn_IN_SQL.Trim = "" Then
                         strSQL.Append("SELECT tblGeometrie.GUID_Ort AS GUID_Ort" & _
                           " FROM tblGeometrie INNER JOIN tblDaten ON tblGeometrie.GUID_Ort = tblDaten.GUID_Ort" & _
@@ -68,7 +68,7 @@ Partial Public Class clsFunctions
 
                 ' SQL Server gets TOP (1) with parentheses. Any DBMS value not listed here
                 ' falls through to Case Else and gets plain TOP 1.
-                Case Enums.eDBMS.MSSQL
+                Case Enums.eDBMS.eSQLServer
                     If ID_AddIn_IN_SQL.Trim = "" Then
                         strSQL.Append("SELECT TOP (1) tblGeometrie.GUID_Ort AS GUID_Ort" & _
                         " FROM tblGeometrie INNER JOIN tblDaten ON tblGeometrie.GUID_Ort = tblDaten.GUID_Ort" & _
@@ -98,7 +98,7 @@ Partial Public Class clsFunctions
             Select Case App.Database.DBMS
                 ' Here "first" means the smallest GUID_Ort in the column's sort order, not the
                 ' row that was stored earliest.
-                Case Enums.eDBMS.Oracle
+                Case Enums.eDBMS.eOracle
                     If ID_AddIn_IN_SQL.Trim = "" Then
                         strSQL.Append("SELECT tblGeometrie.GUID_Ort AS GUID_Ort" & _
                            " FROM tblGeometrie INNER JOIN tblDaten ON tblGeometrie.GUID_Ort = tblDaten.GUID_Ort" & _
@@ -112,7 +112,7 @@ Partial Public Class clsFunctions
                            " ORDER BY tblGeometrie.GUID_Ort")
                     End If
 
-                Case Enums.eDBMS.MySQL
+                Case Enums.eDBMS.eMySQL
                     If ID_AddIn_IN_SQL.Trim = "" Then
                         strSQL.Append("SELECT tblGeometrie.GUID_Ort AS GUID_Ort" & _
                                    " FROM tblGeometrie INNER JOIN tblDaten ON tblGeometrie.GUID_Ort = tblDaten.GUID_Ort" & _
@@ -126,7 +126,7 @@ Partial Public Class clsFunctions
                                     " LIMIT 1")
                     End If
 
-                Case Enums.eDBMS.MSSQL
+                Case Enums.eDBMS.eSQLServer
                     If ID_AddIn_IN_SQL.Trim = "" Then
                         strSQL.Append("SELECT TOP (1) tblGeometrie.GUID_Ort AS GUID_Ort" & _
                                    " FROM tblGeometrie INNER JOIN tblDaten ON tblGeometrie.GUID_Ort = tblDaten.GUID_Ort" & _
@@ -169,7 +169,7 @@ Partial Public Class clsFunctions
 
         ' NZ turns a DBNull in the first column into "" before ToString is called. A place
         ' whose GUID_Ort is null therefore ends up in the "" branch below.
-        GUID_Ort = clsGlobalFunctions.NZ(dataset.Tables(0).Rows(0).Item(0), "").ToString
+        GUID_Ort = Standard.Components.clsGlobalFunctions.NZ(dataset.Tables(0).Rows(0).Item(0), "").ToString
 
         dataset?.Dispose()
         dataset = Nothing
@@ -177,7 +177,7 @@ Partial Public Class clsFunctions
         ' A value that contains only whitespace also counts as no match. Only a non-blank
         ' value is passed on for formatting.
         If GUID_Ort.Trim <> "" Then
-            Return clsGlobalFunctions.FormatGUID_Std(GUID_Ort)
+            Return Standard.Components.clsGlobalFunctions.FormatGUID_Std(GUID_Ort)
         Else
             Return ""
         End If
@@ -206,7 +206,7 @@ Partial Public Class clsFunctions
         If SortByOrtsbezeichnung = True Then
 
             Select Case App.Database.DBMS
-                Case Enums.eDBMS.Oracle
+                Case Enums.eDBMS.eOracle
                     If ID_AddIn_IN_SQL.Trim = "" Then
                         strSQL.Append("SELECT tblGeometrie.GUID_Ort AS GUID_Ort" & _
                                     " FROM tblGeometrie INNER JOIN tblDaten ON tblGeometrie.GUID_Ort = tblDaten.GUID_Ort" & _
@@ -223,7 +223,7 @@ Partial Public Class clsFunctions
                     End If
 
                 ' MySQL again puts LIMIT 1 after the descending ORDER BY instead of using TOP.
-                Case Enums.eDBMS.MySQL
+                Case Enums.eDBMS.eMySQL
                     If ID_AddIn_IN_SQL.Trim = "" Then
                         strSQL.Append("SELECT tblGeometrie.GUID_Ort AS GUID_Ort" & _
                             " FROM tblGeometrie INNER JOIN tblDaten ON tblGeometrie.GUID_Ort = tblDaten.GUID_Ort" & _
@@ -239,7 +239,7 @@ Partial Public Class clsFunctions
 
 
                 ' SQL Server uses TOP (1). Any other DBMS not listed uses TOP 1 in Case Else.
-                Case Enums.eDBMS.MSSQL
+                Case Enums.eDBMS.eSQLServer
                     If ID_AddIn_IN_SQL.Trim = "" Then
                         strSQL.Append("SELECT TOP (1) tblGeometrie.GUID_Ort AS GUID_Ort" & _
                             " FROM tblGeometrie INNER JOIN tblDaten ON tblGeometrie.GUID_Ort = tblDaten.GUID_Ort" & _
@@ -267,7 +267,7 @@ Partial Public Class clsFunctions
             ' Here "last" means the largest GUID_Ort in the column's sort order, not the row
             ' that was stored most recently.
             Select Case App.Database.DBMS
-                Case Enums.eDBMS.Oracle
+                Case Enums.eDBMS.eOracle
                     If ID_AddIn_IN_SQL.Trim = "" Then
                         strSQL.Append("SELECT tblGeometrie.GUID_Ort AS GUID_Ort" & _
                                    " FROM tblGeometrie INNER JOIN tblDaten ON tblGeometrie.GUID_Ort = tblDaten.GUID_Ort" & _
@@ -282,7 +282,7 @@ Partial Public Class clsFunctions
                     End If
 
 
-                Case Enums.eDBMS.MySQL
+                Case Enums.eDBMS.eMySQL
                     If ID_AddIn_IN_SQL.Trim = "" Then
                         strSQL.Append("SELECT tblGeometrie.GUID_Ort AS GUID_Ort" & _
                                   " FROM tblGeometrie INNER JOIN tblDaten ON tblGeometrie.GUID_Ort = tblDaten.GUID_Ort" & _
@@ -297,7 +297,7 @@ Partial Public Class clsFunctions
                     End If
 
 
-                Case Enums.eDBMS.MSSQL
+                Case Enums.eDBMS.eSQLServer
                     If ID_AddIn_IN_SQL.Trim = "" Then
                         strSQL.Append("SELECT TOP (1) tblGeometrie.GUID_Ort AS GUID_Ort" & _
                                   " FROM tblGeometrie INNER JOIN tblDaten ON tblGeometrie.GUID_Ort = tblDaten.GUID_Ort" & _
@@ -337,7 +337,7 @@ Partial Public Class clsFunctions
 
         ' NZ maps a DBNull first column to "", so ToString never sees DBNull and a null
         ' GUID_Ort leads to the "" return.
-        GUID_Ort = clsGlobalFunctions.NZ(dataset.Tables(0).Rows(0).Item(0), "").ToString
+        GUID_Ort = Standard.Components.clsGlobalFunctions.NZ(dataset.Tables(0).Rows(0).Item(0), "").ToString
 
         dataset?.Dispose()
         dataset = Nothing
@@ -345,7 +345,7 @@ Partial Public Class clsFunctions
         ' Blank or whitespace-only values are reported as no match. Only non-blank values are
         ' formatted.
         If GUID_Ort.Trim <> "" Then
-            Return clsGlobalFunctions.FormatGUID_Std(GUID_Ort)
+            Return Standard.Components.clsGlobalFunctions.FormatGUID_Std(GUID_Ort)
         Else
             Return ""
         End If

@@ -31,7 +31,7 @@ Partial Public Class clsFunctions
     ' With SQL Server CE the name sort is never used, and the GUID order applies instead. The
     ' parameter is ByVal, so the caller's value is unchanged.
     Select Case App.Database.DBMS
-      Case Enums.eDBMS.SQLServerCE
+      Case Enums.eDBMS.eSQLServerCompact
         SortByOrtsbezeichnung = False
     End Select
 
@@ -43,7 +43,7 @@ Partial Public Class clsFunctions
       Select Case App.Database.DBMS
         ' Oracle has no TOP or LIMIT here. ROWNUM is assigned before ORDER BY at the same query
         ' level, so the sort sits in the inner query and ROWNUM < 2 is applied outside it.
-        Case Enums.eDBMS.Oracle
+        Case Enums.eDBMS.eOracle
           If ID_AddIn_IN_SQL.Trim = "" Then
             strSQL.Append("SELECT GUID_Ort FROM (SELECT tblGeometrie.GUID_Ort AS GUID_Ort FROM tblGeometrie INNER JOIN tblDaten ON tblGeometrie.GUID_Ort = tblDaten.GUID_Ort WHERE ")
             ' The subqueries read tblGeometrie without the Flag_Deleted filter, so a deleted row
@@ -63,7 +63,7 @@ Partial Public Class clsFunctions
             strSQL.Append("ID_AddIn IN (" & ID_AddIn_IN_SQL & ") ORDER BY tblGeometrie.Ortsbezeichnung DESC,tblGeometrie.ID_Ort DESC) WHERE ROWNUM < 2")
           End If
         ' PostgreSQL keeps the single-query form and caps it with LIMIT 1.
-        Case Enums.eDBMS.PostgreSQL
+        Case Enums.eDBMS.ePostGreSQL
           If ID_AddIn_IN_SQL.Trim = "" Then
             strSQL.Append("SELECT tblGeometrie.GUID_Ort AS GUID_Ort FROM tblGeometrie INNER JOIN tblDaten ON tblGeometrie.GUID_Ort = tblDaten.GUID_Ort WHERE ")
             strSQL.Append("tblGeometrie.Flag_Deleted=0 AND (tblGeometrie.Ortsbezeichnung < (SELECT Ortsbezeichnung FROM tblGeometrie WHERE GUID_Ort=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Ort, App.Database.OLEDBConnection, ",", True) & ") OR ")
@@ -97,7 +97,7 @@ Partial Public Class clsFunctions
       ' Ranks by the GUID column alone, using whatever order that column type has in the given
       ' database. Neighbours can therefore differ between systems for the same data.
       Select Case App.Database.DBMS
-        Case Enums.eDBMS.Oracle
+        Case Enums.eDBMS.eOracle
           ' The add-in filter and the no-filter case must keep the same ORDER BY. Otherwise the
           ' two modes would step through records in different orders.
           If ID_AddIn_IN_SQL.Trim = "" Then
@@ -109,7 +109,7 @@ Partial Public Class clsFunctions
             strSQL.Append("tblGeometrie.Flag_Deleted=0 AND tblGeometrie.GUID_Ort < " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Ort, App.Database.OLEDBConnection, ",", True) & " AND ")
             strSQL.Append("ID_AddIn IN (" & ID_AddIn_IN_SQL & ") ORDER BY tblGeometrie.GUID_Ort DESC) WHERE ROWNUM < 2")
           End If
-        Case Enums.eDBMS.PostgreSQL
+        Case Enums.eDBMS.ePostGreSQL
           If ID_AddIn_IN_SQL.Trim = "" Then
             strSQL.Append("SELECT tblGeometrie.GUID_Ort AS GUID_Ort FROM tblGeometrie INNER JOIN tblDaten ON tblGeometrie.GUID_Ort = tblDaten.GUID_Ort WHERE ")
             strSQL.Append("tblGeometrie.Flag_Deleted=0 AND tblGeometrie.GUID_Ort < " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Ort, App.Database.OLEDBConnection, ",", True) & " ")
@@ -174,13 +174,13 @@ Partial Public Class clsFunctions
       Select Case App.Database.DBMS
         ' The cast makes MIN compare the text form of the GUID. The Else branch compares the
         ' column's own type, so "first" can mean a different row there.
-        Case Enums.eDBMS.MySQL
+        Case Enums.eDBMS.eMySQL
           GUID_Ort_Group = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT MIN(CAST(GUID_Group AS VARCHAR(36))) FROM tblDaten WHERE ID_AddIn=0", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
-        Case Enums.eDBMS.SQLServerCE
+        Case Enums.eDBMS.eSQLServerCompact
           GUID_Ort_Group = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT MIN(CAST(GUID_Group AS NVARCHAR(36))) FROM tblDaten WHERE ID_AddIn=0", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
-        Case Enums.eDBMS.PostgreSQL
+        Case Enums.eDBMS.ePostGreSQL
           GUID_Ort_Group = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT MIN(CAST(GUID_Group AS CHARACTER VARYING(36))) FROM tblDaten WHERE ID_AddIn=0", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
-        Case Enums.eDBMS.Oracle
+        Case Enums.eDBMS.eOracle
           ' Oracle uses a wider text cast than the other systems. Keep it as it stands when this
           ' query changes.
           GUID_Ort_Group = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT MIN(CAST(GUID_Group AS VARCHAR(38))) FROM tblDaten WHERE ID_AddIn=0", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
@@ -194,13 +194,13 @@ Partial Public Class clsFunctions
       Select Case App.Database.DBMS
         ' Same query without the ID_AddIn filter, so add-in rows can be returned as the first
         ' group.
-        Case Enums.eDBMS.MySQL
+        Case Enums.eDBMS.eMySQL
           GUID_Ort_Group = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT MIN(CAST(GUID_Group AS VARCHAR(36))) FROM tblDaten", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
-        Case Enums.eDBMS.SQLServerCE
+        Case Enums.eDBMS.eSQLServerCompact
           GUID_Ort_Group = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT MIN(CAST(GUID_Group AS NVARCHAR(36))) FROM tblDaten", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
-        Case Enums.eDBMS.PostgreSQL
+        Case Enums.eDBMS.ePostGreSQL
           GUID_Ort_Group = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT MIN(CAST(GUID_Group AS CHARACTER VARYING(36))) FROM tblDaten", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
-        Case Enums.eDBMS.Oracle
+        Case Enums.eDBMS.eOracle
           GUID_Ort_Group = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT MIN(CAST(GUID_Group AS VARCHAR(38))) FROM tblDaten", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
         Case Else
           GUID_Ort_Group = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT MIN(GUID_Group) FROM tblDaten", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
@@ -223,15 +223,15 @@ Partial Public Class clsFunctions
     If ExcludeAddInData = True Then
       'wenn AddInOrts-Daten in SQL ausgeschlossen werden sollen
       Select Case App.Database.DBMS
-        Case Enums.eDBMS.MySQL
+        Case Enums.eDBMS.eMySQL
           ' The text cast must match the one in GetGUID_Group_First. Otherwise first and last
           ' would be taken from different orderings.
           GUID_Ort_Group = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT MAX(CAST(GUID_Group AS VARCHAR(36))) FROM tblDaten WHERE ID_AddIn=0", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
-        Case Enums.eDBMS.SQLServerCE
+        Case Enums.eDBMS.eSQLServerCompact
           GUID_Ort_Group = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT MAX(CAST(GUID_Group AS NVARCHAR(36))) FROM tblDaten WHERE ID_AddIn=0", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
-        Case Enums.eDBMS.PostgreSQL
+        Case Enums.eDBMS.ePostGreSQL
           GUID_Ort_Group = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT MAX(CAST(GUID_Group AS CHARACTER VARYING(36))) FROM tblDaten WHERE ID_AddIn=0", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
-        Case Enums.eDBMS.Oracle
+        Case Enums.eDBMS.eOracle
           GUID_Ort_Group = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT MAX(CAST(GUID_Group AS VARCHAR(38))) FROM tblDaten WHERE ID_AddIn=0", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
         Case Else
           GUID_Ort_Group = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT MAX(GUID_Group) FROM tblDaten WHERE ID_AddIn=0", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
@@ -239,13 +239,13 @@ Partial Public Class clsFunctions
     Else
       ' Without the filter, add-in rows take part, so the result can be an add-in group.
       Select Case App.Database.DBMS
-        Case Enums.eDBMS.MySQL
+        Case Enums.eDBMS.eMySQL
           GUID_Ort_Group = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT MAX(CAST(GUID_Group AS VARCHAR(36))) FROM tblDaten", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
-        Case Enums.eDBMS.SQLServerCE
+        Case Enums.eDBMS.eSQLServerCompact
           GUID_Ort_Group = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT MAX(CAST(GUID_Group AS NVARCHAR(36))) FROM tblDaten", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
-        Case Enums.eDBMS.PostgreSQL
+        Case Enums.eDBMS.ePostGreSQL
           GUID_Ort_Group = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT MAX(CAST(GUID_Group AS CHARACTER VARYING(36))) FROM tblDaten", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
-        Case Enums.eDBMS.Oracle
+        Case Enums.eDBMS.eOracle
           GUID_Ort_Group = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT MAX(CAST(GUID_Group AS VARCHAR(38))) FROM tblDaten", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
         Case Else
           GUID_Ort_Group = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT MAX(GUID_Group) FROM tblDaten", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString

@@ -41,13 +41,13 @@ Partial Public Class clsFunctions
         ' groups are included in the step but not in the end-of-list fallback.
         If ExcludeAddInData Then
             Select Case App.Database.DBMS
-                Case eDBMS.Oracle
+                Case eDBMS.eOracle
                     GetGUID_Group_Next = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT GUID_Group FROM tblDaten WHERE GUID_Group > " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Group, App.Database.OLEDBConnection, ",", True) & " AND ID_AddIn=0 AND ROWNUM < 2 ORDER BY GUID_Group", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
-                Case eDBMS.MySQL
+                Case eDBMS.eMySQL
                     GetGUID_Group_Next = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT GUID_Group FROM tblDaten WHERE GUID_Group > " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Group, App.Database.OLEDBConnection, ",", True) & " AND ID_AddIn=0 ORDER BY GUID_Group LIMIT 1", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
-                Case eDBMS.MSSQL
+                Case eDBMS.eSQLServer
                     GetGUID_Group_Next = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT TOP 1 GUID_Group FROM tblDaten WHERE GUID_Group > " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Group, App.Database.OLEDBConnection, ",", True) & " AND ID_AddIn=0 ORDER BY GUID_Group", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
-                Case eDBMS.PostgreSQL
+                Case eDBMS.ePostGreSQL
                     GetGUID_Group_Next = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT TOP (1) GUID_Group FROM tblDaten WHERE GUID_Group > " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Group, App.Database.OLEDBConnection, ",", True) & " AND ID_AddIn=0 ORDER BY GUID_Group", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
                 Case Else
                     ' Other databases use MIN instead of a row limit. With no later group MIN
@@ -56,13 +56,13 @@ Partial Public Class clsFunctions
             End Select
         Else
             Select Case App.Database.DBMS
-                Case eDBMS.Oracle
+                Case eDBMS.eOracle
                     GetGUID_Group_Next = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT GUID_Group FROM tblDaten WHERE GUID_Group > " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Group, App.Database.OLEDBConnection, ",", True) & " AND ROWNUM < 2 ORDER BY GUID_Group", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
-                Case eDBMS.MySQL
+                Case eDBMS.eMySQL
                     GetGUID_Group_Next = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT GUID_Group FROM tblDaten WHERE GUID_Group > " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Group, App.Database.OLEDBConnection, ",", True) & " ORDER BY GUID_Group LIMIT 1", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
-                Case eDBMS.MSSQL
+                Case eDBMS.eSQLServer
                     GetGUID_Group_Next = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT TOP 1 GUID_Group FROM tblDaten WHERE GUID_Group > " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Group, App.Database.OLEDBConnection, ",", True) & " ORDER BY GUID_Group", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
-                Case eDBMS.PostgreSQL
+                Case eDBMS.ePostGreSQL
                     GetGUID_Group_Next = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT TOP (1) GUID_Group FROM tblDaten WHERE GUID_Group > " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Group, App.Database.OLEDBConnection, ",", True) & " ORDER BY GUID_Group", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
                 Case Else
                     GetGUID_Group_Next = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT MIN(GUID_Group) FROM tblDaten WHERE GUID_Group > " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Group, App.Database.OLEDBConnection, ",", True), App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
@@ -84,13 +84,13 @@ Partial Public Class clsFunctions
         'Nur GUIDs berücksichtigen, die nicht einem Combination- oder Geometrischen Duplikate- oder Punktfeld-Zusammenführen entstammen!
         If ExcludeAddInData Then
             Select Case App.Database.DBMS
-                Case eDBMS.Oracle
+                Case eDBMS.eOracle
                     GetGUID_Group_Prev = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT GUID_Group FROM tblDaten WHERE GUID_Group < " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Group, App.Database.OLEDBConnection, ",", True) & " AND ID_AddIn=0 AND ROWNUM < 2 ORDER BY GUID_Group DESC", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
-                Case eDBMS.MySQL
+                Case eDBMS.eMySQL
                     GetGUID_Group_Prev = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT GUID_Group FROM tblDaten WHERE GUID_Group < " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Group, App.Database.OLEDBConnection, ",", True) & " AND ID_AddIn=0 ORDER BY GUID_Group DESC LIMIT 1", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
-                Case eDBMS.MSSQL
+                Case eDBMS.eSQLServer
                     GetGUID_Group_Prev = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT TOP 1 GUID_Group FROM tblDaten WHERE GUID_Group < " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Group, App.Database.OLEDBConnection, ",", True) & " AND ID_AddIn=0 ORDER BY GUID_Group DESC", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
-                Case eDBMS.PostgreSQL
+                Case eDBMS.ePostGreSQL
                     GetGUID_Group_Prev = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT TOP (1) GUID_Group FROM tblDaten WHERE GUID_Group < " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Group, App.Database.OLEDBConnection, ",", True) & " AND ID_AddIn=0 ORDER BY GUID_Group DESC", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
                 Case Else
                     ' As in Next, MAX over an empty set is NULL, which leads to the
@@ -99,13 +99,13 @@ Partial Public Class clsFunctions
             End Select
         Else
             Select Case App.Database.DBMS
-                Case eDBMS.Oracle
+                Case eDBMS.eOracle
                     GetGUID_Group_Prev = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT GUID_Group FROM tblDaten WHERE GUID_Group < " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Group, App.Database.OLEDBConnection, ",", True) & " AND ROWNUM < 2 ORDER BY GUID_Group DESC", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
-                Case eDBMS.MySQL
+                Case eDBMS.eMySQL
                     GetGUID_Group_Prev = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT GUID_Group FROM tblDaten WHERE GUID_Group < " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Group, App.Database.OLEDBConnection, ",", True) & " ORDER BY GUID_Group DESC LIMIT 1", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
-                Case eDBMS.MSSQL
+                Case eDBMS.eSQLServer
                     GetGUID_Group_Prev = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT TOP 1 GUID_Group FROM tblDaten WHERE GUID_Group < " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Group, App.Database.OLEDBConnection, ",", True) & " ORDER BY GUID_Group DESC", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
-                Case eDBMS.PostgreSQL
+                Case eDBMS.ePostGreSQL
                     GetGUID_Group_Prev = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT TOP (1) GUID_Group FROM tblDaten WHERE GUID_Group < " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Group, App.Database.OLEDBConnection, ",", True) & " ORDER BY GUID_Group DESC", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
                 Case Else
                     GetGUID_Group_Prev = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT MAX(GUID_Group) FROM tblDaten WHERE GUID_Group < " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Group, App.Database.OLEDBConnection, ",", True), App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString
@@ -186,7 +186,7 @@ Partial Public Class clsFunctions
         ' PostgreSQL uses IN where the others use =. MIN always yields exactly one row, so
         ' both forms select the same record.
         Select Case App.Database.DBMS
-            Case eDBMS.PostgreSQL
+            Case eDBMS.ePostGreSQL
                 ' The starting point is the ID_Daten of the record with this GUID. If the GUID
                 ' does not exist, the inner select yields NULL and ID_Daten > NULL matches
                 ' nothing. The outer select then returns no value, which leads to the fallback
@@ -231,7 +231,7 @@ Partial Public Class clsFunctions
         End If
 
         Select Case App.Database.DBMS
-            Case eDBMS.PostgreSQL
+            Case eDBMS.ePostGreSQL
                 ' ID_Daten need not belong to an existing record, since the search starts
                 ' strictly above it. For example, ID_Daten = 0 returns the first ungrouped
                 ' record with a positive ID that passes the filters.
@@ -271,7 +271,7 @@ Partial Public Class clsFunctions
         End If
 
         Select Case App.Database.DBMS
-            Case eDBMS.PostgreSQL
+            Case eDBMS.ePostGreSQL
                 GetGUID_Daten_Prev = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, "SELECT GUID_Daten FROM tblDaten WHERE ID_Daten IN (" _
                                                                                                                      & "SELECT MAX(ID_Daten) FROM tblDaten WHERE ID_Daten < (SELECT ID_Daten FROM tblDaten WHERE GUID_Daten=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Daten, App.Database.OLEDBConnection, ",", True) & ") " & SQL_AndWhere.ToString _
                                                                                                                      & ")", App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString

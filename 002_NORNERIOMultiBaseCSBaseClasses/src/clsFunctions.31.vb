@@ -328,7 +328,7 @@ Partial Public Class clsFunctions
         ' rows are read. Only Case Else advances Progress and honours a cancel.
         Select Case Application.Database.DBMS
 
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess
 
                 oAllData = Application.NetObjects.Access.GetDataSet(Application.Database.OLEDBConnection, "SELECT ID_Daten AS ID_Daten FROM tblDaten", Application.Database.CommandTimeOut, False, Application.Database.OLEDBTransaction, True, 0)
 
@@ -339,7 +339,7 @@ Partial Public Class clsFunctions
                 ' column not typed Int32. Only the Case Else branch maps NULL to 0 through NZ.
                 oListOfIntegerToReturn = (From r As DataRow In oAllData.Tables(0) Select r.Field(Of Integer)("ID_Daten")).ToList
 
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
 
                 oAllData = Application.NetObjects.Access.GetDataSet(Application.Database.OLEDBConnection, "SELECT ID_Daten AS ID_Daten FROM tblDaten", Application.Database.CommandTimeOut, False, Application.Database.OLEDBTransaction, True, 0)
 
@@ -352,7 +352,7 @@ Partial Public Class clsFunctions
                 ' OverflowException for any ID above 2,147,483,647.
                 oListOfIntegerToReturn = oListOfIntegerOriginal.ConvertAll(Of Integer)(AddressOf Convert.ToInt32).ToList
 
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQL_Server
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
 
                 oAllData = Application.NetObjects.Access.GetDataSet(Application.Database.OLEDBConnection, "SELECT ID_Daten AS ID_Daten FROM tblDaten", Application.Database.CommandTimeOut, False, Application.Database.OLEDBTransaction, True, 0)
 
@@ -361,7 +361,7 @@ Partial Public Class clsFunctions
 
                 oListOfIntegerToReturn = (From r As DataRow In oAllData.Tables(0) Select r.Field(Of Integer)("ID_Daten")).ToList
 
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MySQL
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eMySQL
 
                 oAllData = Application.NetObjects.Access.GetDataSet(Application.Database.OLEDBConnection, "SELECT ID_Daten AS ID_Daten FROM tblDaten", Application.Database.CommandTimeOut, False, Application.Database.OLEDBTransaction, True, 0)
 
@@ -422,7 +422,7 @@ Partial Public Class clsFunctions
 
         Select Case Application.Database.DBMS
 
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess
 
                 ' CStr turns the Access GUID into text so Field(Of String) can read it.
                 ' Field(Of String) on a Guid-typed column would throw InvalidCastException.
@@ -435,7 +435,7 @@ Partial Public Class clsFunctions
                 ' or cancel.
                 oGUIDCollectionToReturn.GUIDs = (From r As DataRow In oAllData.Tables(0) Select r.Field(Of String)("GUID_Daten")).ToList
 
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
 
                 oAllData = Application.NetObjects.Access.GetDataSet(Application.Database.OLEDBConnection, "SELECT GUID_Daten AS GUID_Daten FROM tblDaten", Application.Database.CommandTimeOut, False, Application.Database.OLEDBTransaction, True, 0)
 
@@ -446,7 +446,7 @@ Partial Public Class clsFunctions
                 ' Nothing entries in GUIDs.
                 oGUIDCollectionToReturn.GUIDs = (From r As DataRow In oAllData.Tables(0) Select r.Field(Of String)("GUID_Daten")).ToList()
 
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQL_Server
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
 
                 ' varchar(36) holds the hyphenated text form: 32 hex digits plus 4 hyphens.
                 oAllData = Application.NetObjects.Access.GetDataSet(Application.Database.OLEDBConnection, "SELECT CAST(GUID_Daten AS varchar(36)) AS GUID_Daten FROM tblDaten", Application.Database.CommandTimeOut, False, Application.Database.OLEDBTransaction, True, 0)
@@ -456,7 +456,7 @@ Partial Public Class clsFunctions
 
                 oGUIDCollectionToReturn.GUIDs = (From r As DataRow In oAllData.Tables(0) Select r.Field(Of String)("GUID_Daten")).ToList
 
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MySQL
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eMySQL
 
                 oAllData = Application.NetObjects.Access.GetDataSet(Application.Database.OLEDBConnection, "SELECT CAST(GUID_Daten AS varchar(36)) AS GUID_Daten FROM tblDaten", Application.Database.CommandTimeOut, False, Application.Database.OLEDBTransaction, True, 0)
 

@@ -73,7 +73,7 @@ Partial Public Class clsFunctions
                 DataCounter.Addition("tblBeobachter", NORNERIO.Standard.Components.clsGlobalFunctions.NZ(Application.NetObjects.Access.DCount(Application.Database.OLEDBConnection, "*", "tblBeobachter", "Flag_Deleted=0 AND GUID_Ansprechberinger = " & clsGlobalFunctions.FormatGUID(GUID, Application.Database.OLEDBConnection, ",", True), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), 0), "Beobachter, Ansprechberinger")
                 If RetVal = 3 Then
                     Select Case Application.Database.DBMS
-                        Case Standard.BaseClasses.Enums.eDBMS.Postgres, Standard.BaseClasses.Enums.eDBMS.Oracle
+                        Case Standard.BaseClasses.Enums.eDBMS.ePostGreSQL, Standard.BaseClasses.Enums.eDBMS.eOracle
                             ' Zentrale goes into the SQL as a quoted literal rather than
                             ' through FormatGUID. Trim drops surrounding spaces, and Replace
                             ' doubles every single quote so the literal stays closed. For
@@ -91,7 +91,7 @@ Partial Public Class clsFunctions
                 ' Alias_Zentrale.
                 If RetVal = 3 Then
                     Select Case Application.Database.DBMS
-                        Case Standard.BaseClasses.Enums.eDBMS.Postgres, Standard.BaseClasses.Enums.eDBMS.Oracle
+                        Case Standard.BaseClasses.Enums.eDBMS.ePostGreSQL, Standard.BaseClasses.Enums.eDBMS.eOracle
                             DataCounter.Addition("tblBeobachter", NORNERIO.Standard.Components.clsGlobalFunctions.NZ(Application.NetObjects.Access.DCount(Application.Database.OLEDBConnection, "*", "tblBeobachter", "Flag_Deleted=0 AND UPPER(Verweis_Zentrale)=UPPER('" & Zentrale.Trim.Replace("'", "''") & "')", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), 0), "Beobachter, Verweis-Zentrale")
                         Case Else
                             DataCounter.Addition("tblBeobachter", NORNERIO.Standard.Components.clsGlobalFunctions.NZ(Application.NetObjects.Access.DCount(Application.Database.OLEDBConnection, "*", "tblBeobachter", "Flag_Deleted=0 AND Verweis_Zentrale='" & Zentrale.Trim.Replace("'", "''") & "'", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), 0), "Beobachter, Verweis-Zentrale")
@@ -114,7 +114,7 @@ Partial Public Class clsFunctions
                 DataCounter.Addition("tblDaten", NORNERIO.Standard.Components.clsGlobalFunctions.NZ(Application.NetObjects.Access.DCount(Application.Database.OLEDBConnection, "*", "tblDaten", "GUID_GeprueftVon = " & clsGlobalFunctions.FormatGUID(GUID, Application.Database.OLEDBConnection, ",", True), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), 0), "Beobachtungen, Geprüft von")
                 If RetVal = 3 Then
                     Select Case Application.Database.DBMS
-                        Case Standard.BaseClasses.Enums.eDBMS.Postgres, Standard.BaseClasses.Enums.eDBMS.Oracle
+                        Case Standard.BaseClasses.Enums.eDBMS.ePostGreSQL, Standard.BaseClasses.Enums.eDBMS.eOracle
                             ' Observations are matched on the Zentrale text rather than on a
                             ' GUID. This count therefore follows the name stored for this
                             ' observer, not the observer record itself.
@@ -151,7 +151,7 @@ Partial Public Class clsFunctions
                 ' its Zentrale and its Alias_Zentrale columns.
                 If RetVal = 3 Then
                     Select Case Application.Database.DBMS
-                        Case Standard.BaseClasses.Enums.eDBMS.Postgres, Standard.BaseClasses.Enums.eDBMS.Oracle
+                        Case Standard.BaseClasses.Enums.eDBMS.ePostGreSQL, Standard.BaseClasses.Enums.eDBMS.eOracle
                             ' The Ringserien count is filed under the key "tblRinge", although
                             ' the query reads tblRingserien. Any code that looks counts up by
                             ' key finds it together with the tblRinge entries, while the label

@@ -159,7 +159,7 @@ Partial Public Class clsFunctions
 		DBMS = Access.DBMS(OleDBConnection)
 		Select Case DBMS
 
-			Case eDBMS.SQLServer
+			Case eDBMS.eSQLServer
 				' Side effect: a database that has the marker table but lacks MultiBaseCS gets
 				' that table created before the check. The result is a Boolean returned as
 				' Object, and any DBMS other than SQL Server gives False.
@@ -572,7 +572,7 @@ Partial Public Class clsFunctions
 		DBMS = Access.DBMS(OleDBConnection)
 		Select Case DBMS
 
-			Case eDBMS.SQLServer
+			Case eDBMS.eSQLServer
 				' Same side effect as in IsMultiBaseCSHomeDataBase. The marker here is the
 				' MultiBaseCS_BirdBaseBeringer table.
 				If Access.ExistTable(OleDBConnection, "MultiBaseCS_BirdBaseBeringer", OleDBTransaction, False) = True And Access.ExistTable(OleDBConnection, "MultiBaseCS", OleDBTransaction, False) = False Then

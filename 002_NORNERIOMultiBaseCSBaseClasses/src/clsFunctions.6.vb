@@ -169,7 +169,7 @@ Partial Public Class clsFunctions
     Application.NetObjects.Access.OpenConnection(DBConnection)
 
     Select Case Application.NetObjects.Access.DBMS(DBConnection)
-      Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSSQL, NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSSQLCE
+      Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServerCompact
         If Application.NetObjects.Access.ExistField(DBConnection, "GMapNETcache", "InsertDate", Nothing) = True Then
           If Application.Optionen.LocalizationSettings.GMap_MaxKachelAge > 0 OrElse Application.Optionen.LocalizationSettings.GMap_MaxKachelCount > 0 Then
             Application.ClearErrorInfos()
@@ -195,7 +195,7 @@ Partial Public Class clsFunctions
           End If
         End If
 
-      Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle
+      Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
         ' Unlike the SQL Server branch, this branch does not check for the InsertDate column. It
         ' also stamps NULL dates even when neither limit is set.
         Application.ClearErrorInfos()
@@ -214,7 +214,7 @@ Partial Public Class clsFunctions
           Application.NetObjects.Access.Execute(DBConnection, SQL, Application.Database.CommandTimeOut, Nothing, True)
         End If
 
-      Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Postgres
+      Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
         Application.ClearErrorInfos()
         ' PostgreSQL folds unquoted identifiers to lower case, so the mixed-case table and
         ' column names are quoted with Chr(34).

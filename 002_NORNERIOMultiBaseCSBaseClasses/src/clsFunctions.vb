@@ -267,8 +267,8 @@ Partial Public Class clsFunctions
         ' returns False before anything is written.
         DBMS = Application.NetObjects.Access.DBMS(oCnn)
         Select Case DBMS
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLServer,
-            NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle, NORNERIO.Standard.BaseClasses.Enums.eDBMS.PostgreSQL
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer,
+            NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle, NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
             Case Else
                 Return False
         End Select
@@ -289,9 +289,9 @@ Partial Public Class clsFunctions
         ' empty and the indexes are just Idx_X, Idx_Y and so on. For example, table "Punkte"
         ' on PostgreSQL gets index "Idx_punkte_X".
         Select Case DBMS
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
                 TableNamePrefix = TableName.Trim.ToUpper & "_"
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.PostgreSQL
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                 TableNamePrefix = TableName.Trim.ToLower & "_"
         End Select
 
@@ -317,11 +317,11 @@ Partial Public Class clsFunctions
 
             If PrimaryKeyFieldName.Trim <> "" Then
                 Select Case DBMS
-                    Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLServer
+                    Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                         str.Append(" PRIMARY KEY (" & PrimaryKeyFieldName.Trim & ")")
-                    Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.PostgreSQL
+                    Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                         str.Append(", PRIMARY KEY (" & PrimaryKeyFieldName.Trim & ")")
-                    Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle
+                    Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
                         str.Append(", PRIMARY KEY (" & PrimaryKeyFieldName.Trim & ")")
                 End Select
             End If
@@ -453,7 +453,7 @@ Partial Public Class clsFunctions
         ' Only PostgreSQL and Oracle get a GEOM column; SQL Server tables stay with X, Y,
         ' sFeature and EPSG.
         Select Case DBMS
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.PostgreSQL
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                 If Application.NetObjects.Access.ExistField(oCnn, TableName_Full, "GEOM") = False Then
                     ' Both PostGIS steps swallow their errors. On a server where the extension
                     ' cannot be created, the table is still used without GEOM, and
@@ -476,7 +476,7 @@ Partial Public Class clsFunctions
 
                     End Try
                 End If
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
                 ' Unlike the PostgreSQL branch, a failure to add SDO_GEOMETRY is not caught
                 ' here.
                 If Application.NetObjects.Access.ExistField(oCnn, TableName_Full, "GEOM") = False Then

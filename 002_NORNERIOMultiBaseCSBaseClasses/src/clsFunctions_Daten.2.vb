@@ -32,7 +32,7 @@ Partial Public Class clsFunctions
 
         Select Case App.Database.DBMS
 
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLite
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLite
 
                 ' When no lower ID matches, MAX yields NULL, the outer query returns no row and NZ
                 ' turns that into "".

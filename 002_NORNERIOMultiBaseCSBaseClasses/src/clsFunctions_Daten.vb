@@ -97,43 +97,43 @@ Partial Public Class clsFunctions
 
         Select Case App.Database.DBMS
 
-            Case Enums.eDBMS.SQLServer
+            Case Enums.eDBMS.eSQLServer
                 '-----------------------------------------------------------
                 strSQL = ""
                 ' The cast makes MIN compare the text form of the ID, so "first" means lowest
                 ' in character order. 36 characters hold a GUID written as 32 hex digits plus
                 ' 4 hyphens.
                 strSQL = strSQL & "SELECT MIN(CAST(GUID_Daten AS VARCHAR(36))) FROM tblDaten "
-                strSQL = strSQL & "WHERE GUID_Group=" & clsGlobalFunctions.FormatGUID(GUID_Group, App.Database.OLEDBConnection, ",", True)
+                strSQL = strSQL & "WHERE GUID_Group=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Group, App.Database.OLEDBConnection, ",", True)
                 '-----------------------------------------------------------
-                GUID_Daten = clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString()
+                GUID_Daten = Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString()
 
-            Case Enums.eDBMS.SQLServerCompact
+            Case Enums.eDBMS.eSQLServerCompact
                 '-----------------------------------------------------------
                 strSQL = ""
                 strSQL = strSQL & "SELECT MIN(CAST(GUID_Daten AS NVARCHAR(36))) FROM tblDaten "
-                strSQL = strSQL & "WHERE GUID_Group=" & clsGlobalFunctions.FormatGUID(GUID_Group, App.Database.OLEDBConnection, ",", True)
+                strSQL = strSQL & "WHERE GUID_Group=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Group, App.Database.OLEDBConnection, ",", True)
                 '-----------------------------------------------------------
-                GUID_Daten = clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString()
+                GUID_Daten = Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString()
 
 
-            Case Enums.eDBMS.PostgreSQL
+            Case Enums.eDBMS.ePostGreSQL
 
                 '-----------------------------------------------------------
                 strSQL = ""
                 strSQL = strSQL & "SELECT MIN(CAST(GUID_Daten AS CHARACTER VARYING(36))) FROM tblDaten "
-                strSQL = strSQL & "WHERE GUID_Group=" & clsGlobalFunctions.FormatGUID(GUID_Group, App.Database.OLEDBConnection, ",", True)
+                strSQL = strSQL & "WHERE GUID_Group=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Group, App.Database.OLEDBConnection, ",", True)
                 '-----------------------------------------------------------
-                GUID_Daten = clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString()
+                GUID_Daten = Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString()
 
-            Case Enums.eDBMS.MySQL
+            Case Enums.eDBMS.eMySQL
                 '-----------------------------------------------------------
                 strSQL = ""
                 ' 38 characters is the 36-character GUID text plus two more characters.
                 strSQL = strSQL & "SELECT MIN(CAST(GUID_Daten AS VARCHAR(38))) FROM tblDaten "
-                strSQL = strSQL & "WHERE GUID_Group=" & clsGlobalFunctions.FormatGUID(GUID_Group, App.Database.OLEDBConnection, ",", True)
+                strSQL = strSQL & "WHERE GUID_Group=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Group, App.Database.OLEDBConnection, ",", True)
                 '-----------------------------------------------------------
-                GUID_Daten = clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString()
+                GUID_Daten = Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString()
 
             Case Else
 
@@ -141,9 +141,9 @@ Partial Public Class clsFunctions
                 ' Other systems take MIN over the column as stored, so ordering follows that
                 ' system's comparison for the column type.
                 strSQL = strSQL & "SELECT MIN(GUID_Daten) FROM tblDaten "
-                strSQL = strSQL & "WHERE GUID_Group=" & clsGlobalFunctions.FormatGUID(GUID_Group, App.Database.OLEDBConnection, ",", True)
+                strSQL = strSQL & "WHERE GUID_Group=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Group, App.Database.OLEDBConnection, ",", True)
 
-                GUID_Daten = clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString()
+                GUID_Daten = Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString()
 
 
         End Select
@@ -174,7 +174,7 @@ Partial Public Class clsFunctions
 
         Select Case App.Database.DBMS
 
-            Case Enums.eDBMS.SQLServer
+            Case Enums.eDBMS.eSQLServer
                 '-----------------------------------------------------------
                 strSQL = ""
                 strSQL = strSQL & "SELECT MIN(CAST(GUID_Aufnahme AS VARCHAR(36))) FROM tblAufnahme "
@@ -183,33 +183,33 @@ Partial Public Class clsFunctions
                 ' leaves "IN ()", which is not a valid condition.
                 strSQL = strSQL & "WHERE ID_Aufnahmetyp IN (" & ID_AddIn_IN_SQL & ")"
                 '-----------------------------------------------------------
-                GUID_Aufnahme = clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString()
+                GUID_Aufnahme = Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString()
 
-            Case Enums.eDBMS.SQLServerCompact
+            Case Enums.eDBMS.eSQLServerCompact
 
                 '-----------------------------------------------------------
                 strSQL = ""
                 strSQL = strSQL & "SELECT MIN(CAST(GUID_Aufnahme AS NVARCHAR(36))) FROM tblAufnahme "
                 strSQL = strSQL & "WHERE ID_Aufnahmetyp IN (" & ID_AddIn_IN_SQL & ")"
                 '-----------------------------------------------------------
-                GUID_Aufnahme = clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString()
+                GUID_Aufnahme = Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString()
 
 
-            Case Enums.eDBMS.PostgreSQL
+            Case Enums.eDBMS.ePostGreSQL
                 '-----------------------------------------------------------
                 strSQL = ""
                 strSQL = strSQL & "SELECT MIN(CAST(GUID_Aufnahme AS CHARACTER VARYING(36))) FROM tblAufnahme "
                 strSQL = strSQL & "WHERE ID_Aufnahmetyp IN (" & ID_AddIn_IN_SQL & ")"
                 '-----------------------------------------------------------
-                GUID_Aufnahme = clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString()
+                GUID_Aufnahme = Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString()
 
-            Case Enums.eDBMS.MySQL
+            Case Enums.eDBMS.eMySQL
                 '-----------------------------------------------------------
                 strSQL = ""
                 strSQL = strSQL & "SELECT MIN(CAST(GUID_Aufnahme AS VARCHAR(38))) FROM tblAufnahme "
                 strSQL = strSQL & "WHERE ID_Aufnahmetyp IN (" & ID_AddIn_IN_SQL & ")"
                 '-----------------------------------------------------------
-                GUID_Aufnahme = clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString()
+                GUID_Aufnahme = Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString()
 
 
             Case Else
@@ -218,7 +218,7 @@ Partial Public Class clsFunctions
                 strSQL = strSQL & "SELECT MIN(GUID_Aufnahme) FROM tblAufnahme "
                 strSQL = strSQL & "WHERE ID_Aufnahmetyp IN (" & ID_AddIn_IN_SQL & ")"
 
-                GUID_Aufnahme = clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString()
+                GUID_Aufnahme = Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString()
 
 
         End Select
@@ -245,7 +245,7 @@ Partial Public Class clsFunctions
 
         Select Case App.Database.DBMS
 
-            Case Enums.eDBMS.SQLServer
+            Case Enums.eDBMS.eSQLServer
 
                 '-----------------------------------------------------------
                 strSQL = ""
@@ -254,34 +254,34 @@ Partial Public Class clsFunctions
                 strSQL = strSQL & "SELECT MAX(CAST(GUID_Aufnahme AS VARCHAR(36))) FROM tblAufnahme "
                 strSQL = strSQL & "WHERE ID_Aufnahmetyp IN (" & ID_AddIn_IN_SQL & ")"
                 '-----------------------------------------------------------
-                GUID_Aufnahme = clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString()
+                GUID_Aufnahme = Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString()
 
-            Case Enums.eDBMS.SQLServerCompact
+            Case Enums.eDBMS.eSQLServerCompact
 
                 '-----------------------------------------------------------
                 strSQL = ""
                 strSQL = strSQL & "SELECT MAX(CAST(GUID_Aufnahme AS NVARCHAR(36))) FROM tblAufnahme "
                 strSQL = strSQL & "WHERE ID_Aufnahmetyp IN (" & ID_AddIn_IN_SQL & ")"
                 '-----------------------------------------------------------
-                GUID_Aufnahme = clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString()
+                GUID_Aufnahme = Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString()
 
 
-            Case Enums.eDBMS.PostgreSQL
+            Case Enums.eDBMS.ePostGreSQL
 
                 '-----------------------------------------------------------
                 strSQL = ""
                 strSQL = strSQL & "SELECT MAX(CAST(GUID_Aufnahme AS CHARACTER VARYING(36))) FROM tblAufnahme "
                 strSQL = strSQL & "WHERE ID_Aufnahmetyp IN (" & ID_AddIn_IN_SQL & ")"
                 '-----------------------------------------------------------
-                GUID_Aufnahme = clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString()
+                GUID_Aufnahme = Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString()
 
-            Case Enums.eDBMS.MySQL
+            Case Enums.eDBMS.eMySQL
                 '-----------------------------------------------------------
                 strSQL = ""
                 strSQL = strSQL & "SELECT MAX(CAST(GUID_Aufnahme AS VARCHAR(38))) FROM tblAufnahme "
                 strSQL = strSQL & "WHERE ID_Aufnahmetyp IN (" & ID_AddIn_IN_SQL & ")"
                 '-----------------------------------------------------------
-                GUID_Aufnahme = clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString()
+                GUID_Aufnahme = Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString()
 
 
             Case Else
@@ -290,7 +290,7 @@ Partial Public Class clsFunctions
                 strSQL = strSQL & "SELECT MAX(GUID_Aufnahme) FROM tblAufnahme "
                 strSQL = strSQL & "WHERE ID_Aufnahmetyp IN (" & ID_AddIn_IN_SQL & ")"
 
-                GUID_Aufnahme = clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString()
+                GUID_Aufnahme = Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString()
 
 
         End Select
@@ -318,7 +318,7 @@ Partial Public Class clsFunctions
 
         Select Case App.Database.DBMS
 
-            Case Enums.eDBMS.SQLServer
+            Case Enums.eDBMS.eSQLServer
                 '-----------------------------------------------------------
                 strSQL = ""
                 ' Each system gets its own way to keep one row: TOP for SQL Server and SQL
@@ -327,26 +327,26 @@ Partial Public Class clsFunctions
                 ' This compares and sorts GUID_Aufnahme without the text cast used in First
                 ' and Last, so the order is the one the database applies to the column's own
                 ' type.
-                strSQL = strSQL & "WHERE ID_Aufnahmetyp IN (" & ID_AddIn_IN_SQL & ") AND GUID_Aufnahme < " & clsGlobalFunctions.FormatGUID(GUID_Aufnahme, App.Database.OLEDBConnection, ",", True) & "  ORDER BY GUID_Aufnahme DESC"
+                strSQL = strSQL & "WHERE ID_Aufnahmetyp IN (" & ID_AddIn_IN_SQL & ") AND GUID_Aufnahme < " & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Aufnahme, App.Database.OLEDBConnection, ",", True) & "  ORDER BY GUID_Aufnahme DESC"
                 '-----------------------------------------------------------
-                GUID_Aufnahme_Prev = clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString()
+                GUID_Aufnahme_Prev = Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString()
 
-            Case Enums.eDBMS.SQLServerCompact
+            Case Enums.eDBMS.eSQLServerCompact
                 '-----------------------------------------------------------
                 strSQL = ""
                 strSQL = strSQL & "SELECT TOP (1) GUID_Aufnahme FROM tblAufnahme "
-                strSQL = strSQL & "WHERE ID_Aufnahmetyp IN (" & ID_AddIn_IN_SQL & ") AND GUID_Aufnahme < " & clsGlobalFunctions.FormatGUID(GUID_Aufnahme, App.Database.OLEDBConnection, ",", True) & "  ORDER BY GUID_Aufnahme DESC"
+                strSQL = strSQL & "WHERE ID_Aufnahmetyp IN (" & ID_AddIn_IN_SQL & ") AND GUID_Aufnahme < " & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Aufnahme, App.Database.OLEDBConnection, ",", True) & "  ORDER BY GUID_Aufnahme DESC"
                 '-----------------------------------------------------------
-                GUID_Aufnahme_Prev = clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString()
+                GUID_Aufnahme_Prev = Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString()
 
 
-            Case Enums.eDBMS.PostgreSQL
+            Case Enums.eDBMS.ePostGreSQL
                 '-----------------------------------------------------------
                 strSQL = ""
                 strSQL = strSQL & "SELECT GUID_Aufnahme FROM tblAufnahme "
-                strSQL = strSQL & "WHERE ID_Aufnahmetyp IN (" & ID_AddIn_IN_SQL & ") AND GUID_Aufnahme < " & clsGlobalFunctions.FormatGUID(GUID_Aufnahme, App.Database.OLEDBConnection, ",", True) & "  ORDER BY GUID_Aufnahme DESC LIMIT 1"
+                strSQL = strSQL & "WHERE ID_Aufnahmetyp IN (" & ID_AddIn_IN_SQL & ") AND GUID_Aufnahme < " & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Aufnahme, App.Database.OLEDBConnection, ",", True) & "  ORDER BY GUID_Aufnahme DESC LIMIT 1"
                 '-----------------------------------------------------------
-                GUID_Aufnahme_Prev = clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString()
+                GUID_Aufnahme_Prev = Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString()
 
 
             ' MySQL has no branch of its own here and ends up in this one. MAX over the
@@ -356,9 +356,9 @@ Partial Public Class clsFunctions
                 strSQL = ""
                 strSQL = strSQL & "SELECT MAX(GUID_Aufnahme) FROM tblAufnahme "
                 strSQL = strSQL & "WHERE ID_Aufnahmetyp IN (" & ID_AddIn_IN_SQL & ") "
-                strSQL = strSQL & "AND GUID_Aufnahme < " & clsGlobalFunctions.FormatGUID(GUID_Aufnahme, App.Database.OLEDBConnection, ",", True)
+                strSQL = strSQL & "AND GUID_Aufnahme < " & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Aufnahme, App.Database.OLEDBConnection, ",", True)
 
-                GUID_Aufnahme_Prev = clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString()
+                GUID_Aufnahme_Prev = Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString()
 
 
         End Select
@@ -390,37 +390,37 @@ Partial Public Class clsFunctions
         Dim strSQL As String
 
         Select Case App.Database.DBMS
-            Case Enums.eDBMS.SQLServer
+            Case Enums.eDBMS.eSQLServer
                 '-----------------------------------------------------------
                 strSQL = ""
                 strSQL = strSQL & "SELECT TOP 1 GUID_Aufnahme FROM tblAufnahme "
-                strSQL = strSQL & "WHERE ID_Aufnahmetyp IN (" & ID_AddIn_IN_SQL & ") AND GUID_Aufnahme > " & clsGlobalFunctions.FormatGUID(GUID_Aufnahme, App.Database.OLEDBConnection, ",", True) & "  ORDER BY GUID_Aufnahme"
+                strSQL = strSQL & "WHERE ID_Aufnahmetyp IN (" & ID_AddIn_IN_SQL & ") AND GUID_Aufnahme > " & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Aufnahme, App.Database.OLEDBConnection, ",", True) & "  ORDER BY GUID_Aufnahme"
                 '-----------------------------------------------------------
-                GUID_Aufnahme_Next = clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString()
+                GUID_Aufnahme_Next = Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString()
 
-            Case Enums.eDBMS.SQLServerCompact
+            Case Enums.eDBMS.eSQLServerCompact
                 '-----------------------------------------------------------
                 strSQL = ""
                 strSQL = strSQL & "SELECT TOP (1) GUID_Aufnahme FROM tblAufnahme "
-                strSQL = strSQL & "WHERE ID_Aufnahmetyp IN (" & ID_AddIn_IN_SQL & ") AND GUID_Aufnahme > " & clsGlobalFunctions.FormatGUID(GUID_Aufnahme, App.Database.OLEDBConnection, ",", True) & "  ORDER BY GUID_Aufnahme"
+                strSQL = strSQL & "WHERE ID_Aufnahmetyp IN (" & ID_AddIn_IN_SQL & ") AND GUID_Aufnahme > " & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Aufnahme, App.Database.OLEDBConnection, ",", True) & "  ORDER BY GUID_Aufnahme"
                 '-----------------------------------------------------------
-                GUID_Aufnahme_Next = clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString()
-            Case Enums.eDBMS.PostgreSQL
+                GUID_Aufnahme_Next = Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString()
+            Case Enums.eDBMS.ePostGreSQL
                 '-----------------------------------------------------------
                 strSQL = ""
                 strSQL = strSQL & "SELECT GUID_Aufnahme FROM tblAufnahme "
-                strSQL = strSQL & "WHERE ID_Aufnahmetyp IN (" & ID_AddIn_IN_SQL & ") AND GUID_Aufnahme > " & clsGlobalFunctions.FormatGUID(GUID_Aufnahme, App.Database.OLEDBConnection, ",", True) & "  ORDER BY GUID_Aufnahme LIMIT 1"
+                strSQL = strSQL & "WHERE ID_Aufnahmetyp IN (" & ID_AddIn_IN_SQL & ") AND GUID_Aufnahme > " & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Aufnahme, App.Database.OLEDBConnection, ",", True) & "  ORDER BY GUID_Aufnahme LIMIT 1"
                 '-----------------------------------------------------------
-                GUID_Aufnahme_Next = clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString()
+                GUID_Aufnahme_Next = Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString()
 
             ' MySQL also lands here. MIN over the larger values gives the nearest following
             ' entry without a row-limit clause.
             Case Else
                 strSQL = ""
                 strSQL = strSQL & "SELECT MIN(GUID_Aufnahme) FROM tblAufnahme "
-                strSQL = strSQL & "WHERE ID_Aufnahmetyp IN (" & ID_AddIn_IN_SQL & ") AND GUID_Aufnahme > " & clsGlobalFunctions.FormatGUID(GUID_Aufnahme, App.Database.OLEDBConnection, ",", True)
+                strSQL = strSQL & "WHERE ID_Aufnahmetyp IN (" & ID_AddIn_IN_SQL & ") AND GUID_Aufnahme > " & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Aufnahme, App.Database.OLEDBConnection, ",", True)
                 '-----------------------------------------------------------
-                GUID_Aufnahme_Next = clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString()
+                GUID_Aufnahme_Next = Standard.Components.clsGlobalFunctions.NZ(App.NetObjects.Access.ExecuteScalar(App.Database.OLEDBConnection, strSQL, App.Database.CommandTimeOut, App.Database.OLEDBTransaction, True), "").ToString()
         End Select
 
 

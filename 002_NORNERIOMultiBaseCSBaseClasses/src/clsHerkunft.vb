@@ -492,7 +492,7 @@ Public Class clsHerkunft
         ClearData()
 
         Select Case _App.Database.DBMS
-            Case Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+            Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
                 ' GROSS KLEIN Schreibung wird nicht beachtet
                 _ID_Herkunft = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Herkunft", "tblHerkunft", "LTRIM(RTRIM(UPPER(Herkunft))) LIKE UPPER(" & FormatValue(Herkunft.Trim, True, True, "", _App.Database.DBMS) & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction), 0)
             Case Else
@@ -648,7 +648,7 @@ Public Class clsHerkunft
 				' - Hauptschlüssel darf auch nicht bereits vorhanden sein
 
 				Select Case _App.Database.DBMS
-					Case Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+					Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
                         ' Oracle and PostgreSQL compare names case-insensitively through UPPER.
                         ' Other systems compare the trimmed names directly, so case handling
                         ' follows that database.
@@ -671,7 +671,7 @@ Public Class clsHerkunft
                 ' own row.
                 If CompanyOldValue.Trim.ToLower <> _Herkunft.Trim.ToLower Then
                     Select Case _App.Database.DBMS
-                        Case Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+                        Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
                             ' GROSS KLEIN Schreibung wird nicht beachtet
                             If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "ID_Herkunft", "tblHerkunft", "RTRIM(LTRIM(UPPER(Herkunft)))=UPPER(" & FormatValue(_Herkunft.Trim, True, True, "", _App.Database.DBMS) & ") AND NOT Flag_Deleted=1", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction) > 0 Then
                                 rt = False
@@ -752,7 +752,7 @@ Public Class clsHerkunft
         s_Erfassungszeitraum = _Erfassungszeitraum.Trim
 
         Select Case _App.Database.DBMS
-            Case Enums.eDBMS.Oracle
+            Case Enums.eDBMS.eOracle
                 _App.NetObjects.Functions.OracleUpdateCLOB_DoWork(_App.Database.OLEDBConnection, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
 
                 ' Oracle statements carry at most 4000 characters per text. The full text is
@@ -833,7 +833,7 @@ Public Class clsHerkunft
         ' discarded otherwise, so they cannot attach to a later Store.
         If _App.NetObjects.Query.ExecuteNonQuery > 0 Then
             Select Case _App.Database.DBMS
-                Case Enums.eDBMS.Oracle
+                Case Enums.eDBMS.eOracle
                     ' Memos speichern
                     '
                     _App.NetObjects.Functions.OracleUpdateCLOB_DoWork(_App.Database.OLEDBConnection, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
@@ -846,7 +846,7 @@ Public Class clsHerkunft
             Store = True
         Else
             Select Case _App.Database.DBMS
-                Case Enums.eDBMS.Oracle
+                Case Enums.eDBMS.eOracle
                     ' Temp - CLOBS löschen
                     '
                     _App.NetObjects.Functions.OracleUpdateCLOB_Clear()

@@ -295,7 +295,7 @@ Public Class clsKorrekturElement
     Public Sub Delete()
         If (Application.Database.OLEDBConnection Is Nothing) Then Exit Sub
         Select Case (Application.Database.DBMS)
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQL_Server_CE, NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQL_Server_Standard
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServerCompact, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                 If (Application.NetObjects.Access.Execute(Application.Database.OLEDBConnection, "DELETE FROM tblKorrekturElemente WHERE GUID_KorrekturElement=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(_GUID_KorrekturElement, Application.Database.OLEDBConnection, ",", True), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True) > 0) Then
                     ' The linked records are marked only after a row was actually deleted.
                     ' ClearData must come after this, since it empties the GUIDs used here.

@@ -83,7 +83,7 @@ Public Class clsKorrekturInformationenList
         ' no limit. With no ORDER BY, the database decides which rows fall inside it.
         If _MaxItems > 0 Then
             Select Case _App.Database.DBMS
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MS_Access, NORNERIO.Standard.BaseClasses.Enums.eDBMS.MS_SQL
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                     strSQL.Append("TOP " & _MaxItems & " ")
             End Select
         End If
@@ -104,7 +104,7 @@ Public Class clsKorrekturInformationenList
         End If
         If _MaxItems > 0 Then
             Select Case _App.Database.DBMS
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.ORACLE
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
                     If strWhere.Length > 0 Then
                         strWhere.Append(" AND ")
                     End If
@@ -118,7 +118,7 @@ Public Class clsKorrekturInformationenList
 
         If _MaxItems > 0 Then
             Select Case _App.Database.DBMS
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MySQL
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eMySQL
                     strSQL.Append(" LIMIT " & MaxItems)
             End Select
         End If

@@ -483,7 +483,7 @@ Public Class clsLiteratur
         ' match, whichever one the lookup returns is loaded. Autor and Jahr are applied only
         ' when nothing matches.
         Select Case _App.Database.DBMS
-            Case eDBMS.Oracle, eDBMS.PostgreSQL
+            Case eDBMS.eOracle, eDBMS.ePostGreSQL
                 _ID_Literatur = CInt(NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Literatur", "tblLiteratur", "LTRIM(RTRIM(UPPER(Titel))) LIKE UPPER(" & FormatValue(Titel.Trim, True, True, "", _App.Database.DBMS, False, False, False) & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0))
             Case Else
                 _ID_Literatur = CInt(NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Literatur", "tblLiteratur", "LTRIM(RTRIM(Titel)) LIKE " & FormatValue(Titel.Trim, True, True, "", _App.Database.DBMS, False, False, False), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0))
@@ -634,14 +634,14 @@ Public Class clsLiteratur
                 ' A record not yet in the table must not match any stored title.
                 If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "ID_Literatur", "tblLiteratur", "GUID_Literatur=" & FormatGUID(_GUID_Literatur, _App.Database.OLEDBConnection, ",", True), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True) = 0 Then
                     Select Case _App.Database.DBMS
-                        Case eDBMS.SQL_SERVER
+                        Case eDBMS.eSQLServer
                             ' In SQL, NOT (NULL=1) is unknown, so rows whose Flag_Deleted is
                             ' NULL never count as duplicates, the same as deleted rows.
                             If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "ID_Literatur", "tblLiteratur", "RTRIM(LTRIM(CAST(Titel AS NVARCHAR(MAX))))=" & FormatValue(_Titel.Trim, True, True, "", _App.Database.DBMS, False, False, False) & " AND NOT Flag_Deleted=1", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True) > 0 Then
                                 bOK = False
                                 _CanStoreErrors.Add("Der angegebene Literatur-Titel ist bereits vorhanden.")
                             End If
-                        Case eDBMS.Oracle, eDBMS.PostgreSQL
+                        Case eDBMS.eOracle, eDBMS.ePostGreSQL
                             ' On Oracle and PostgreSQL both sides are upper-cased, so titles
                             ' that differ only in case count as duplicates. The other branches
                             ' use = and follow the database collation.
@@ -662,12 +662,12 @@ Public Class clsLiteratur
                     Dim nTitel As String = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Titel", "tblLiteratur", "GUID_Literatur=" & FormatGUID(_GUID_Literatur, _App.Database.OLEDBConnection, ",", True), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString.Trim
                     If nTitel.Trim.ToLower <> _Titel.Trim.ToLower Then
                         Select Case _App.Database.DBMS
-                            Case eDBMS.SQL_SERVER
+                            Case eDBMS.eSQLServer
                                 If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "ID_Literatur", "tblLiteratur", "RTRIM(LTRIM(CAST(Titel AS NVARCHAR(MAX))))=" & FormatValue(_Titel.Trim, True, True, "", _App.Database.DBMS, False, False, False) & " AND NOT Flag_Deleted=1", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True) > 0 Then
                                     bOK = False
                                     _CanStoreErrors.Add("Der angegebene Literatur-Titel ist bereits vorhanden.")
                                 End If
-                            Case eDBMS.Oracle, eDBMS.PostgreSQL
+                            Case eDBMS.eOracle, eDBMS.ePostGreSQL
                                 If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "ID_Literatur", "tblLiteratur", "RTRIM(LTRIM(UPPER(Titel))) LIKE UPPER(" & FormatValue(_Titel.Trim, True, True, "", _App.Database.DBMS, False, False, False) & ") AND NOT Flag_Deleted=1", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True) > 0 Then
                                     bOK = False
                                     _CanStoreErrors.Add("Der angegebene Literatur-Titel ist bereits vorhanden.")
@@ -722,7 +722,7 @@ Public Class clsLiteratur
         nSchlagwort = _Schlagwort.Trim
 
         Select Case _App.Database.DBMS
-            Case eDBMS.Oracle
+            Case eDBMS.eOracle
                 ' Runs any CLOB writes still queued before this record queues its own.
                 _App.NetObjects.Functions.OracleUpdateCLOB_DoWork(_App.Database.OLEDBConnection, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
                 ' Values longer than 4000 characters are queued for a separate CLOB write
@@ -760,11 +760,11 @@ Public Class clsLiteratur
             mSQL.Append("NewID,RefID,Flag_Geprueft,")
             mSQL.Append("Flag_Service,Date_Create,Date_Insert,Date_Changed")
             mSQL.Append(") VALUES (")
-            mSQL.Append(FormatGUID(_GUID_Literatur, _App.Database.OLEDBConnection, ",", True) & "," & FormatGUID(_GUID_Replace, _App.Database.OLEDBConnection, ",", True) & "," & _ID_Literatur & "," & FormatValue(_Autor, True, True, "", _App.Database.DBMS, True, False, False) & "," & FormatValue(nTitel, True, True, "", eDBMS.Access, False, False, False) & "," & FormatValue(nUntertitel, True, True, "", eDBMS.Access, False, False, False) & "," & FormatValue(_Jahr, False, True, "0", eDBMS.Access, False, False, False) & ",")
-            mSQL.Append(FormatValue(_Dokumententyp, True, True, "", eDBMS.Access, False, False, False) & "," & FormatValue(_Zeitschrift, True, True, "", eDBMS.Access, False, False, False) & "," & FormatValue(_Jahrgang, True, True, "", eDBMS.Access, False, False, False) & "," & FormatValue(_Heft, True, True, "", eDBMS.Access, False, False, False) & "," & FormatValue(_Seiten, True, True, "", eDBMS.Access, False, False, False) & "," & FormatValue(_Verlag, True, True, "", eDBMS.Access, False, False, False) & ",")
-            mSQL.Append(FormatValue(_BandNr, True, True, "", eDBMS.Access, False, False, False) & "," & FormatValue(_Journal, True, True, "", eDBMS.Access, False, False, False) & "," & FormatValue(_Vermerk, True, True, "", eDBMS.Access, False, False, False) & ",")
-            mSQL.Append(FormatValue(nDateiname, True, True, "", eDBMS.Access, False, False, False) & "," & FormatValue(_Signatur, True, True, "", eDBMS.Access, False, False, False) & "," & FormatValue(nSchlagwort, True, True, "", eDBMS.Access, False, False, False) & "," & FormatValue(_Vorhanden, True, True, "", eDBMS.Access, False, False, False) & "," & FormatBoolean(_Flag_Deleted, _App.Database.OLEDBConnection) & "," & FormatBoolean(_Flag_Visible, _App.Database.OLEDBConnection) & ",")
-            mSQL.Append(FormatValue(_NewID, False, True, "0", eDBMS.Access, False, False, False) & "," & FormatValue(_RefID, False, True, "0", eDBMS.Access, False, False, False) & "," & FormatBoolean(_Flag_Geprueft, _App.Database.OLEDBConnection) & ",")
+            mSQL.Append(FormatGUID(_GUID_Literatur, _App.Database.OLEDBConnection, ",", True) & "," & FormatGUID(_GUID_Replace, _App.Database.OLEDBConnection, ",", True) & "," & _ID_Literatur & "," & FormatValue(_Autor, True, True, "", _App.Database.DBMS, True, False, False) & "," & FormatValue(nTitel, True, True, "", eDBMS.eAccess, False, False, False) & "," & FormatValue(nUntertitel, True, True, "", eDBMS.eAccess, False, False, False) & "," & FormatValue(_Jahr, False, True, "0", eDBMS.eAccess, False, False, False) & ",")
+            mSQL.Append(FormatValue(_Dokumententyp, True, True, "", eDBMS.eAccess, False, False, False) & "," & FormatValue(_Zeitschrift, True, True, "", eDBMS.eAccess, False, False, False) & "," & FormatValue(_Jahrgang, True, True, "", eDBMS.eAccess, False, False, False) & "," & FormatValue(_Heft, True, True, "", eDBMS.eAccess, False, False, False) & "," & FormatValue(_Seiten, True, True, "", eDBMS.eAccess, False, False, False) & "," & FormatValue(_Verlag, True, True, "", eDBMS.eAccess, False, False, False) & ",")
+            mSQL.Append(FormatValue(_BandNr, True, True, "", eDBMS.eAccess, False, False, False) & "," & FormatValue(_Journal, True, True, "", eDBMS.eAccess, False, False, False) & "," & FormatValue(_Vermerk, True, True, "", eDBMS.eAccess, False, False, False) & ",")
+            mSQL.Append(FormatValue(nDateiname, True, True, "", eDBMS.eAccess, False, False, False) & "," & FormatValue(_Signatur, True, True, "", eDBMS.eAccess, False, False, False) & "," & FormatValue(nSchlagwort, True, True, "", eDBMS.eAccess, False, False, False) & "," & FormatValue(_Vorhanden, True, True, "", eDBMS.eAccess, False, False, False) & "," & FormatBoolean(_Flag_Deleted, _App.Database.OLEDBConnection) & "," & FormatBoolean(_Flag_Visible, _App.Database.OLEDBConnection) & ",")
+            mSQL.Append(FormatValue(_NewID, False, True, "0", eDBMS.eAccess, False, False, False) & "," & FormatValue(_RefID, False, True, "0", eDBMS.eAccess, False, False, False) & "," & FormatBoolean(_Flag_Geprueft, _App.Database.OLEDBConnection) & ",")
             ' An insert gives Date_Create, Date_Insert and Date_Changed the same timestamp.
             ' The in-memory dates are not refreshed and keep their loaded or empty values
             ' until the record is read again.
@@ -774,14 +774,14 @@ Public Class clsLiteratur
         Else
             mSQL.Append("UPDATE tblLiteratur SET ")
             mSQL.Append("GUID_Replace=" & FormatGUID(_GUID_Replace, _App.Database.OLEDBConnection, ",", True) & ",ID_Literatur=" & _ID_Literatur & ",Autor=" & FormatValue(_Autor, True, True, "", _App.Database.DBMS, True, False, False) & ",")
-            mSQL.Append("Titel=" & FormatValue(nTitel, True, True, "", eDBMS.Access, False, False, False) & ",Untertitel=" & FormatValue(nUntertitel, True, True, "", eDBMS.Access, False, False, False) & ",Jahr=" & FormatValue(_Jahr, False, True, "0", eDBMS.Access, False, False, False) & ",")
-            mSQL.Append("Dokumententyp=" & FormatValue(_Dokumententyp, True, True, "", eDBMS.Access, False, False, False) & ",Zeitschrift=" & FormatValue(_Zeitschrift, True, True, "", eDBMS.Access, False, False, False) & ",Jahrgang=" & FormatValue(_Jahrgang, True, True, "", eDBMS.Access, False, False, False) & ",")
-            mSQL.Append("BandNr=" & FormatValue(_BandNr, True, True, "", eDBMS.Access, False, False, False) & ",Journal=" & FormatValue(_Journal, True, True, "", eDBMS.Access, False, False, False) & ",Vermerk=" & FormatValue(_Vermerk, True, True, "", eDBMS.Access, False, False, False) & ",")
-            mSQL.Append("Heft=" & FormatValue(_Heft, True, True, "", eDBMS.Access, False, False, False) & ",Seiten=" & FormatValue(_Seiten, True, True, "", eDBMS.Access, False, False, False) & ",Verlag=" & FormatValue(_Verlag, True, True, "", eDBMS.Access, False, False, False) & ",")
-            mSQL.Append("Dateiname=" & FormatValue(nDateiname, True, True, "", eDBMS.Access, False, False, False) & ",")
-            mSQL.Append("Signatur=" & FormatValue(_Signatur, True, True, "", eDBMS.Access, False, False, False) & ",Schlagwort=" & FormatValue(nSchlagwort, True, True, "", eDBMS.Access, False, False, False) & ",Vorhanden=" & FormatValue(_Vorhanden, True, True, "", eDBMS.Access, False, False, False) & ",")
+            mSQL.Append("Titel=" & FormatValue(nTitel, True, True, "", eDBMS.eAccess, False, False, False) & ",Untertitel=" & FormatValue(nUntertitel, True, True, "", eDBMS.eAccess, False, False, False) & ",Jahr=" & FormatValue(_Jahr, False, True, "0", eDBMS.eAccess, False, False, False) & ",")
+            mSQL.Append("Dokumententyp=" & FormatValue(_Dokumententyp, True, True, "", eDBMS.eAccess, False, False, False) & ",Zeitschrift=" & FormatValue(_Zeitschrift, True, True, "", eDBMS.eAccess, False, False, False) & ",Jahrgang=" & FormatValue(_Jahrgang, True, True, "", eDBMS.eAccess, False, False, False) & ",")
+            mSQL.Append("BandNr=" & FormatValue(_BandNr, True, True, "", eDBMS.eAccess, False, False, False) & ",Journal=" & FormatValue(_Journal, True, True, "", eDBMS.eAccess, False, False, False) & ",Vermerk=" & FormatValue(_Vermerk, True, True, "", eDBMS.eAccess, False, False, False) & ",")
+            mSQL.Append("Heft=" & FormatValue(_Heft, True, True, "", eDBMS.eAccess, False, False, False) & ",Seiten=" & FormatValue(_Seiten, True, True, "", eDBMS.eAccess, False, False, False) & ",Verlag=" & FormatValue(_Verlag, True, True, "", eDBMS.eAccess, False, False, False) & ",")
+            mSQL.Append("Dateiname=" & FormatValue(nDateiname, True, True, "", eDBMS.eAccess, False, False, False) & ",")
+            mSQL.Append("Signatur=" & FormatValue(_Signatur, True, True, "", eDBMS.eAccess, False, False, False) & ",Schlagwort=" & FormatValue(nSchlagwort, True, True, "", eDBMS.eAccess, False, False, False) & ",Vorhanden=" & FormatValue(_Vorhanden, True, True, "", eDBMS.eAccess, False, False, False) & ",")
             mSQL.Append("Flag_Deleted=" & FormatBoolean(_Flag_Deleted, _App.Database.OLEDBConnection) & ",Flag_Visible=" & FormatBoolean(_Flag_Visible, _App.Database.OLEDBConnection) & ",")
-            mSQL.Append("NewID=" & FormatValue(_NewID, False, True, "0", eDBMS.Access, False, False, False) & ",RefID=" & FormatValue(_RefID, False, True, "0", eDBMS.Access, False, False, False) & ",Flag_Geprueft=" & FormatBoolean(_Flag_Geprueft, _App.Database.OLEDBConnection) & ",")
+            mSQL.Append("NewID=" & FormatValue(_NewID, False, True, "0", eDBMS.eAccess, False, False, False) & ",RefID=" & FormatValue(_RefID, False, True, "0", eDBMS.eAccess, False, False, False) & ",Flag_Geprueft=" & FormatBoolean(_Flag_Geprueft, _App.Database.OLEDBConnection) & ",")
             ' An update only moves Date_Changed; the GUID is the key and is not written.
             mSQL.Append("Flag_Service=" & FormatBoolean(_Flag_Service, _App.Database.OLEDBConnection) & ",Date_Changed=" & sCurDate)
             mSQL.Append(" WHERE GUID_Literatur=" & FormatGUID(_GUID_Literatur, _App.Database.OLEDBConnection, ",", True))
@@ -791,7 +791,7 @@ Public Class clsLiteratur
         ' Store can be retried with the same values.
         If _App.NetObjects.Query.ExecuteNonQuery > 0 Then
             Select Case _App.Database.DBMS
-                Case eDBMS.Oracle
+                Case eDBMS.eOracle
                     ' The queued CLOB writes run only after the statement succeeded, so on an
                     ' insert the row they update exists.
                     _App.NetObjects.Functions.OracleUpdateCLOB_DoWork(_App.Database.OLEDBConnection, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
@@ -800,7 +800,7 @@ Public Class clsLiteratur
             Return True
         Else
             Select Case _App.Database.DBMS
-                Case eDBMS.Oracle
+                Case eDBMS.eOracle
                     ' On failure the queue is emptied, so the long texts are not written by a
                     ' later Store of another record.
                     _App.NetObjects.Functions.OracleUpdateCLOB_Clear()

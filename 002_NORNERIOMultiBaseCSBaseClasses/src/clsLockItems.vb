@@ -60,7 +60,7 @@ Public Class clsLockItems
             ' The caller's list is normalised in place with FormatGUID_Std and then stored as that
             ' same instance. Duplicates are not removed here.
             For i = 0 To value.Count - 1
-                value(i) = clsGlobalFunctions.FormatGUID_Std(value(i))
+                value(i) = Standard.Components.clsGlobalFunctions.FormatGUID_Std(value(i))
             Next
             _Hashtable_Items.Add(ID_Entity, value)
         End Set
@@ -81,9 +81,9 @@ Public Class clsLockItems
             End If
             For j = 0 To lists.Count - 1
                 If (sqlString.ToString.Trim = "") Then
-                    sqlString.Append(clsGlobalFunctions.FormatGUID(lists(j), _App.Database.OLEDBConnection, ",", True))
+                    sqlString.Append(Standard.Components.clsGlobalFunctions.FormatGUID(lists(j), _App.Database.OLEDBConnection, ",", True))
                 Else
-                    sqlString.Append("," & clsGlobalFunctions.FormatGUID(lists(j), _App.Database.OLEDBConnection, ",", True))
+                    sqlString.Append("," & Standard.Components.clsGlobalFunctions.FormatGUID(lists(j), _App.Database.OLEDBConnection, ",", True))
                 End If
 
                 ' A batch is sent once the IN list passes MaxQueryLength, or at the last item, so
@@ -270,9 +270,9 @@ Public Class clsLockItems
                 If (CancelRequested = True) Then Exit For
                 DoEvents()
                 If (sqlString.ToString.Trim = "") Then
-                    sqlString.Append(clsGlobalFunctions.FormatGUID(lID, _App.Database.OLEDBConnection, ",", True))
+                    sqlString.Append(Standard.Components.clsGlobalFunctions.FormatGUID(lID, _App.Database.OLEDBConnection, ",", True))
                 Else
-                    sqlString.Append("," & clsGlobalFunctions.FormatGUID(lID, _App.Database.OLEDBConnection, ",", True))
+                    sqlString.Append("," & Standard.Components.clsGlobalFunctions.FormatGUID(lID, _App.Database.OLEDBConnection, ",", True))
                 End If
 
                 ' The last batch is detected by value through Last. A GUID equal to the last one
@@ -282,11 +282,11 @@ Public Class clsLockItems
                     For Each dr As DataRow In d.Tables(0).Rows
                         If (CancelRequested = True) Then Exit For
                         DoEvents()
-                        temp = clsGlobalFunctions.NZ(dr.Item("GUID_Item"), "").ToString
+                        temp = Standard.Components.clsGlobalFunctions.NZ(dr.Item("GUID_Item"), "").ToString
                         If (temp.Trim = "") Then Continue For
                         ' Normalised the same way as Items, so the Contains checks in
                         ' Items_Remove_GUIDs_Locked and Items_Remove_GUIDs_UnLocked match.
-                        temp = clsGlobalFunctions.FormatGUID_Std(temp)
+                        temp = Standard.Components.clsGlobalFunctions.FormatGUID_Std(temp)
                         If (Not Locked.Contains(temp)) Then
                             Locked.Add(temp)
                         End If
@@ -373,16 +373,16 @@ Public Class clsLockItems
         Select Case ID_Entity
             Case clsEnums.eLockEntity.Beobachtungen
             Case clsEnums.eLockEntity.OrteUndGebiete
-                Daten = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT GUID_Daten FROM tblDaten WHERE GUID_Ort=" & clsGlobalFunctions.FormatGUID(GUID_Parent, _App.Database.OLEDBConnection, ",", True), _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
+                Daten = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT GUID_Daten FROM tblDaten WHERE GUID_Ort=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Parent, _App.Database.OLEDBConnection, ",", True), _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
                 If (Not Daten Is Nothing) Then
                     For Each dr As DataRow In Daten.Tables(0).Rows
-                        Add_GUID_Item(clsEnums.eLockEntity.Beobachtungen, clsGlobalFunctions.NZ(dr("GUID_Daten"), "").ToString)
+                        Add_GUID_Item(clsEnums.eLockEntity.Beobachtungen, Standard.Components.clsGlobalFunctions.NZ(dr("GUID_Daten"), "").ToString)
                     Next
                 End If
-                Daten = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT GUID_Daten FROM tblTrash WHERE GUID_Ort=" & clsGlobalFunctions.FormatGUID(GUID_Parent, _App.Database.OLEDBConnection, ",", True), _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
+                Daten = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT GUID_Daten FROM tblTrash WHERE GUID_Ort=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Parent, _App.Database.OLEDBConnection, ",", True), _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
                 If (Not Daten Is Nothing) Then
                     For Each dr As DataRow In Daten.Tables(0).Rows
-                        Add_GUID_Item(clsEnums.eLockEntity.Beobachtungen, clsGlobalFunctions.NZ(dr("GUID_Daten"), "").ToString)
+                        Add_GUID_Item(clsEnums.eLockEntity.Beobachtungen, Standard.Components.clsGlobalFunctions.NZ(dr("GUID_Daten"), "").ToString)
                     Next
                 End If
         End Select
@@ -399,7 +399,7 @@ Public Class clsLockItems
         End If
         ' Compares after normalising, so the same GUID written in a different format is not added
         ' twice.
-        If (list.Contains(clsGlobalFunctions.FormatGUID_Std(GUID_Item)) = False) Then list.Add(clsGlobalFunctions.FormatGUID_Std(GUID_Item))
+        If (list.Contains(Standard.Components.clsGlobalFunctions.FormatGUID_Std(GUID_Item)) = False) Then list.Add(Standard.Components.clsGlobalFunctions.FormatGUID_Std(GUID_Item))
         _Hashtable_Items.Add(ID_Entity, list)
         Return True
     End Function
@@ -413,7 +413,7 @@ Public Class clsLockItems
             list = New List(Of String)
         End If
         For Each GUID_Item In GUIDs_Item
-            If (list.Contains(clsGlobalFunctions.FormatGUID_Std(GUID_Item)) = False) Then list.Add(clsGlobalFunctions.FormatGUID_Std(GUID_Item))
+            If (list.Contains(Standard.Components.clsGlobalFunctions.FormatGUID_Std(GUID_Item)) = False) Then list.Add(Standard.Components.clsGlobalFunctions.FormatGUID_Std(GUID_Item))
         Next
         _Hashtable_Items.Add(ID_Entity, list)
         Return True
@@ -428,7 +428,7 @@ Public Class clsLockItems
             list = New List(Of String)
         End If
         For i = 0 To GUIDs_Item.Count - 1
-            If (list.Contains(clsGlobalFunctions.FormatGUID_Std(GUIDs_Item.Item(i))) = False) Then list.Add(clsGlobalFunctions.FormatGUID_Std(GUIDs_Item.Item(i)))
+            If (list.Contains(Standard.Components.clsGlobalFunctions.FormatGUID_Std(GUIDs_Item.Item(i))) = False) Then list.Add(Standard.Components.clsGlobalFunctions.FormatGUID_Std(GUIDs_Item.Item(i)))
         Next
         _Hashtable_Items.Add(ID_Entity, list)
         Return True
@@ -445,7 +445,7 @@ Public Class clsLockItems
         Else
             Return True
         End If
-        If (list.Contains(clsGlobalFunctions.FormatGUID_Std(GUID_Item))) Then list.Remove(clsGlobalFunctions.FormatGUID_Std(GUID_Item))
+        If (list.Contains(Standard.Components.clsGlobalFunctions.FormatGUID_Std(GUID_Item))) Then list.Remove(Standard.Components.clsGlobalFunctions.FormatGUID_Std(GUID_Item))
         _Hashtable_Items.Add(ID_Entity, list)
         Return True
     End Function
@@ -504,13 +504,13 @@ Public Class clsLockItems
         Dim sqlString As New Text.StringBuilder
         If (_App.UserRights.AllowLockItems = False) Then Return False
         If (IgnoreUserRights = False) Then
-            If (Not _App.User.HasRights(clsEnums.eUserRights.LockUnlockObjects, "", "", "")) Then Return False
+            If (Not _App.User.HasRights(clsEnums.eUserRights.eEditLockStatus, "", "", "")) Then Return False
         End If
         For i = 0 To oList.Count - 1
             If (sqlString.ToString.Trim = "") Then
-                sqlString.Append(clsGlobalFunctions.FormatGUID(oList(i), _App.Database.OLEDBConnection, ",", True))
+                sqlString.Append(Standard.Components.clsGlobalFunctions.FormatGUID(oList(i), _App.Database.OLEDBConnection, ",", True))
             Else
-                sqlString.Append("," & clsGlobalFunctions.FormatGUID(oList(i), _App.Database.OLEDBConnection, ",", True))
+                sqlString.Append("," & Standard.Components.clsGlobalFunctions.FormatGUID(oList(i), _App.Database.OLEDBConnection, ",", True))
             End If
 
             If (sqlString.Length > _App.Database.MaxQueryLength Or i = oList.Count - 1) Then
@@ -518,12 +518,12 @@ Public Class clsLockItems
                 ' subquery skips records that are already locked, and once ID_Locktype is restored
                 ' every listed record would count as locked and be skipped. Both tables are
                 ' updated because an observation can be in tblDaten or in tblTrash.
-                _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblDaten SET Flag_LastImport=0,Date_Changed=" & clsGlobalFunctions.FormatDate(Now, _App.Database.OLEDBConnection, False) & " WHERE GUID_Daten IN (" & sqlString.ToString & ") AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_LockType>0)", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
-                _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblTrash SET Flag_LastImport=0,Date_Changed=" & clsGlobalFunctions.FormatDate(Now, _App.Database.OLEDBConnection, False) & " WHERE GUID_Daten IN (" & sqlString.ToString & ") AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_LockType>0)", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
+                _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblDaten SET Flag_LastImport=0,Date_Changed=" & Standard.Components.clsGlobalFunctions.FormatDate(Now, _App.Database.OLEDBConnection, False) & " WHERE GUID_Daten IN (" & sqlString.ToString & ") AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_LockType>0)", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
+                _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblTrash SET Flag_LastImport=0,Date_Changed=" & Standard.Components.clsGlobalFunctions.FormatDate(Now, _App.Database.OLEDBConnection, False) & " WHERE GUID_Daten IN (" & sqlString.ToString & ") AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_LockType>0)", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
 
                 ' Restores the type saved by an earlier disable. After List_Clear_Lock or
                 ' Items_Delete_Lock the saved type is 0, so this leaves the item unlocked.
-                _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_Locktype=ID_LockType_Tmp,Date_Changed=" & clsGlobalFunctions.FormatDate(Now, _App.Database.OLEDBConnection, False) & " WHERE GUID_Item IN (" & sqlString.ToString & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
+                _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_Locktype=ID_LockType_Tmp,Date_Changed=" & Standard.Components.clsGlobalFunctions.FormatDate(Now, _App.Database.OLEDBConnection, False) & " WHERE GUID_Item IN (" & sqlString.ToString & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
                 sqlString.Clear()
             End If
         Next
@@ -539,7 +539,7 @@ Public Class clsLockItems
         Dim sqlString As New Text.StringBuilder
         If (_App.UserRights.AllowLockItems = False) Then Return False
         If (IgnoreUserRights = False) Then
-            If (Not _App.User.HasRights(clsEnums.eUserRights.LockUnlockObjects, "", "", "")) Then Return False
+            If (Not _App.User.HasRights(clsEnums.eUserRights.eEditLockStatus, "", "", "")) Then Return False
         End If
         Dim oList As List(Of String) = Items(ID_Entity)
         Return List_Enable_Lock(oList, IgnoreUserRights)
@@ -553,15 +553,15 @@ Public Class clsLockItems
     Public Function List_Clear_Lock(ByVal oList As List(Of String)) As Boolean
         Dim sqlString As New Text.StringBuilder
         If (_App.UserRights.AllowLockItems = False) Then Return False
-        If (Not _App.User.HasRights(clsEnums.eUserRights.LockUnlockObjects, "", "", "")) Then Return False
+        If (Not _App.User.HasRights(clsEnums.eUserRights.eEditLockStatus, "", "", "")) Then Return False
         For i = 0 To oList.Count - 1
             If (sqlString.ToString.Trim = "") Then
-                sqlString.Append(clsGlobalFunctions.FormatGUID(oList(i), _App.Database.OLEDBConnection, ",", True))
+                sqlString.Append(Standard.Components.clsGlobalFunctions.FormatGUID(oList(i), _App.Database.OLEDBConnection, ",", True))
             Else
-                sqlString.Append("," & clsGlobalFunctions.FormatGUID(oList(i), _App.Database.OLEDBConnection, ",", True))
+                sqlString.Append("," & Standard.Components.clsGlobalFunctions.FormatGUID(oList(i), _App.Database.OLEDBConnection, ",", True))
             End If
             If (sqlString.Length > _App.Database.MaxQueryLength Or i = oList.Count - 1) Then
-                _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_Locktype=0, ID_Locktype_Tmp=0, Date_Changed=" & clsGlobalFunctions.FormatDate(Now, _App.Database.OLEDBConnection, False) & " WHERE GUID_Item IN (" & sqlString.ToString & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
+                _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_Locktype=0, ID_Locktype_Tmp=0, Date_Changed=" & Standard.Components.clsGlobalFunctions.FormatDate(Now, _App.Database.OLEDBConnection, False) & " WHERE GUID_Item IN (" & sqlString.ToString & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
                 sqlString.Clear()
             End If
         Next
@@ -577,21 +577,21 @@ Public Class clsLockItems
         Dim sqlString As New Text.StringBuilder
         If (_App.UserRights.AllowLockItems = False) Then Return False
         If (IgnoreUserRights = False) Then
-            If (Not _App.User.HasRights(clsEnums.eUserRights.LockUnlockObjects, "", "", "")) Then Return False
+            If (Not _App.User.HasRights(clsEnums.eUserRights.eEditLockStatus, "", "", "")) Then Return False
         End If
         ' Runs before the loop and across the whole table, not just the listed GUIDs. Every
         ' active, non-deleted lock gets its current type copied into ID_LockType_Tmp. If the
         ' listed rows were zeroed first, 0 would be saved, and List_Enable_Lock would then restore
         ' 0 instead of the original type.
-        _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_LockType_Tmp=ID_LockType,Date_Changed=" & clsGlobalFunctions.FormatDate(Now, _App.Database.OLEDBConnection, False) & " WHERE ID_LockType_Tmp <> ID_LockType AND ID_LockType > 0 AND Flag_Deleted=0", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
+        _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_LockType_Tmp=ID_LockType,Date_Changed=" & Standard.Components.clsGlobalFunctions.FormatDate(Now, _App.Database.OLEDBConnection, False) & " WHERE ID_LockType_Tmp <> ID_LockType AND ID_LockType > 0 AND Flag_Deleted=0", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
         For i = 0 To oList.Count - 1
             If (sqlString.ToString.Trim = "") Then
-                sqlString.Append(clsGlobalFunctions.FormatGUID(oList(i), _App.Database.OLEDBConnection, ",", True))
+                sqlString.Append(Standard.Components.clsGlobalFunctions.FormatGUID(oList(i), _App.Database.OLEDBConnection, ",", True))
             Else
-                sqlString.Append("," & clsGlobalFunctions.FormatGUID(oList(i), _App.Database.OLEDBConnection, ",", True))
+                sqlString.Append("," & Standard.Components.clsGlobalFunctions.FormatGUID(oList(i), _App.Database.OLEDBConnection, ",", True))
             End If
             If (sqlString.Length > _App.Database.MaxQueryLength Or i = oList.Count - 1) Then
-                _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_Locktype=0,Date_Changed=" & clsGlobalFunctions.FormatDate(Now, _App.Database.OLEDBConnection, False) & " WHERE GUID_Item IN (" & sqlString.ToString & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
+                _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET ID_Locktype=0,Date_Changed=" & Standard.Components.clsGlobalFunctions.FormatDate(Now, _App.Database.OLEDBConnection, False) & " WHERE GUID_Item IN (" & sqlString.ToString & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
                 sqlString.Clear()
             End If
         Next
@@ -603,7 +603,7 @@ Public Class clsLockItems
         Dim sqlString As New Text.StringBuilder
         If (_App.UserRights.AllowLockItems = False) Then Return False
         If (IgnoreUserRights = False) Then
-            If (Not _App.User.HasRights(clsEnums.eUserRights.LockUnlockObjects, "", "", "")) Then Return False
+            If (Not _App.User.HasRights(clsEnums.eUserRights.eEditLockStatus, "", "", "")) Then Return False
         End If
         Dim oList As List(Of String) = Items(ID_Entity)
         Return List_Disable_Lock(oList, IgnoreUserRights)
@@ -612,7 +612,7 @@ Public Class clsLockItems
     Public Function Items_Clear_Lock(ByVal ID_Entity As clsEnums.eLockEntity) As Boolean
         Dim sqlString As New Text.StringBuilder
         If (_App.UserRights.AllowLockItems = False) Then Return False
-        If (Not _App.User.HasRights(clsEnums.eUserRights.LockUnlockObjects, "", "", "")) Then Return False
+        If (Not _App.User.HasRights(clsEnums.eUserRights.eEditLockStatus, "", "", "")) Then Return False
         Dim oList As List(Of String) = Items(ID_Entity)
         Return List_Clear_Lock(oList)
     End Function
@@ -625,7 +625,7 @@ Public Class clsLockItems
     Public Function Items_Add_Lock(ID_Entity As clsEnums.eLockEntity, ID_LockType As Integer, Beschreibung As String) As Boolean
         Dim prg As frmProgress = Nothing
         If (_App.UserRights.AllowLockItems = False) Then Return False
-        If (Not _App.User.HasRights(clsEnums.eUserRights.LockUnlockObjects, "", "", "")) Then Return False
+        If (Not _App.User.HasRights(clsEnums.eUserRights.eEditLockStatus, "", "", "")) Then Return False
         Dim oList As List(Of String) = Items(ID_Entity)
         Dim i As Integer = 0
 
@@ -678,16 +678,16 @@ Public Class clsLockItems
     Public Function Items_Delete_Lock(ByVal ID_Entity As clsEnums.eLockEntity) As Boolean
         Dim sqlString As New Text.StringBuilder
         If (_App.UserRights.AllowLockItems = False) Then Return False
-        If (Not _App.User.HasRights(clsEnums.eUserRights.LockUnlockObjects, "", "", "")) Then Return False
+        If (Not _App.User.HasRights(clsEnums.eUserRights.eEditLockStatus, "", "", "")) Then Return False
         Dim oList As List(Of String) = Items(ID_Entity)
         For i = 0 To oList.Count - 1
             If (sqlString.ToString.Trim = "") Then
-                sqlString.Append(clsGlobalFunctions.FormatGUID(oList(i), _App.Database.OLEDBConnection, ",", True))
+                sqlString.Append(Standard.Components.clsGlobalFunctions.FormatGUID(oList(i), _App.Database.OLEDBConnection, ",", True))
             Else
-                sqlString.Append("," & clsGlobalFunctions.FormatGUID(oList(i), _App.Database.OLEDBConnection, ",", True))
+                sqlString.Append("," & Standard.Components.clsGlobalFunctions.FormatGUID(oList(i), _App.Database.OLEDBConnection, ",", True))
             End If
             If (sqlString.Length > _App.Database.MaxQueryLength Or i = oList.Count - 1) Then
-                _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET Flag_Deleted=1,ID_LockType=0,ID_LockType_Tmp=0,Date_Changed=" & clsGlobalFunctions.FormatDate(Now, _App.Database.OLEDBConnection, False) & " WHERE GUID_Item IN (" & sqlString.ToString & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
+                _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, "UPDATE tblLockStatus SET Flag_Deleted=1,ID_LockType=0,ID_LockType_Tmp=0,Date_Changed=" & Standard.Components.clsGlobalFunctions.FormatDate(Now, _App.Database.OLEDBConnection, False) & " WHERE GUID_Item IN (" & sqlString.ToString & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
                 sqlString.Clear()
             End If
         Next
@@ -701,12 +701,12 @@ Public Class clsLockItems
     ''' </summary>
     Public Function Item_Enable_Lock(ByVal GUID_Item As String) As Boolean
         If (_App.UserRights.AllowLockItems = False) Then Return False
-        If (Not _App.User.HasRights(clsEnums.eUserRights.LockUnlockObjects, "", "", "")) Then Return False
-        Dim sql As String = "UPDATE tblDaten SET Flag_LastImport=0, Date_Changed=" & clsGlobalFunctions.FormatDate(Now, _App.Database.OLEDBConnection, False) & " WHERE GUID_Daten=" & clsGlobalFunctions.FormatGUID(GUID_Item, _App.Database.OLEDBConnection, ",", True)
+        If (Not _App.User.HasRights(clsEnums.eUserRights.eEditLockStatus, "", "", "")) Then Return False
+        Dim sql As String = "UPDATE tblDaten SET Flag_LastImport=0, Date_Changed=" & Standard.Components.clsGlobalFunctions.FormatDate(Now, _App.Database.OLEDBConnection, False) & " WHERE GUID_Daten=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Item, _App.Database.OLEDBConnection, ",", True)
         _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, sql, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
-        sql = "UPDATE tblTrash SET Flag_LastImport=0, Date_Changed=" & clsGlobalFunctions.FormatDate(Now, _App.Database.OLEDBConnection, False) & " WHERE GUID_Daten=" & clsGlobalFunctions.FormatGUID(GUID_Item, _App.Database.OLEDBConnection, ",", True)
+        sql = "UPDATE tblTrash SET Flag_LastImport=0, Date_Changed=" & Standard.Components.clsGlobalFunctions.FormatDate(Now, _App.Database.OLEDBConnection, False) & " WHERE GUID_Daten=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Item, _App.Database.OLEDBConnection, ",", True)
         _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, sql, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
-        sql = "UPDATE tblLockStatus SET ID_LockType=ID_LockType_Tmp, Date_Changed=" & clsGlobalFunctions.FormatDate(Now, _App.Database.OLEDBConnection, False) & " WHERE GUID_Item=" & clsGlobalFunctions.FormatGUID(GUID_Item, _App.Database.OLEDBConnection, ",", True) & " AND (Flag_Deleted=0 OR Flag_Deleted IS NULL)"
+        sql = "UPDATE tblLockStatus SET ID_LockType=ID_LockType_Tmp, Date_Changed=" & Standard.Components.clsGlobalFunctions.FormatDate(Now, _App.Database.OLEDBConnection, False) & " WHERE GUID_Item=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Item, _App.Database.OLEDBConnection, ",", True) & " AND (Flag_Deleted=0 OR Flag_Deleted IS NULL)"
         _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, sql, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
         Return True
     End Function
@@ -717,15 +717,15 @@ Public Class clsLockItems
     ''' </summary>
     Public Function Item_Disable_Lock(ByVal GUID_Item As String) As Boolean
         If (_App.UserRights.AllowLockItems = False) Then Return False
-        If (Not _App.User.HasRights(clsEnums.eUserRights.LockUnlockObjects, "", "", "")) Then Return False
-        Dim sql As String = "UPDATE tblLockStatus SET ID_LockType_Tmp=ID_LockType, ID_LockType=0, Date_Changed=" & clsGlobalFunctions.FormatDate(Now, _App.Database.OLEDBConnection, False) & " WHERE GUID_Item=" & clsGlobalFunctions.FormatGUID(GUID_Item, _App.Database.OLEDBConnection, ",", True) & " AND (Flag_Deleted=0 OR Flag_Deleted IS NULL)"
+        If (Not _App.User.HasRights(clsEnums.eUserRights.eEditLockStatus, "", "", "")) Then Return False
+        Dim sql As String = "UPDATE tblLockStatus SET ID_LockType_Tmp=ID_LockType, ID_LockType=0, Date_Changed=" & Standard.Components.clsGlobalFunctions.FormatDate(Now, _App.Database.OLEDBConnection, False) & " WHERE GUID_Item=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Item, _App.Database.OLEDBConnection, ",", True) & " AND (Flag_Deleted=0 OR Flag_Deleted IS NULL)"
         _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, sql, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
         Return True
     End Function
 
     Public Function Item_Locked(ByVal GUID_Item As String) As Boolean
         ' NULL in Flag_Deleted counts as not deleted.
-        If (_App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblLockStatus", "GUID_Item=" & clsGlobalFunctions.FormatGUID(GUID_Item, _App.Database.OLEDBConnection, ",", True) & " AND ID_LockType > 0 AND (Flag_Deleted=0 OR Flag_Deleted IS NULL)", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)) > 0 Then
+        If (_App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblLockStatus", "GUID_Item=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Item, _App.Database.OLEDBConnection, ",", True) & " AND ID_LockType > 0 AND (Flag_Deleted=0 OR Flag_Deleted IS NULL)", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)) > 0 Then
             Return True
         Else
             Return False
@@ -736,7 +736,7 @@ Public Class clsLockItems
     ''' Looks only in tblDaten; observations in tblTrash with this group are not checked.
     ''' </summary>
     Public Function Group_Locked(ByVal GUID_Group As String) As Boolean
-        If (_App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblLockStatus", "GUID_Item IN (SELECT GUID_Daten FROM tblDaten WHERE GUID_Group=" & clsGlobalFunctions.FormatGUID(GUID_Group, _App.Database.OLEDBConnection, ",", True) & ") AND ID_LockType > 0 AND (Flag_Deleted=0 OR Flag_Deleted IS NULL)", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)) > 0 Then
+        If (_App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblLockStatus", "GUID_Item IN (SELECT GUID_Daten FROM tblDaten WHERE GUID_Group=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Group, _App.Database.OLEDBConnection, ",", True) & ") AND ID_LockType > 0 AND (Flag_Deleted=0 OR Flag_Deleted IS NULL)", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)) > 0 Then
             Return True
         Else
             Return False
@@ -749,7 +749,7 @@ Public Class clsLockItems
     ''' </summary>
     Public Function Item_Add(ByVal GUID_Item As String, ByVal ID_Entity As clsEnums.eLockEntity, ID_LockType As Integer, ByVal Beschreibung As String) As Boolean
         If (_App.UserRights.AllowLockItems = False) Then Return False
-        If (Not _App.User.HasRights(clsEnums.eUserRights.LockUnlockObjects, "", "", "")) Then Return False
+        If (Not _App.User.HasRights(clsEnums.eUserRights.eEditLockStatus, "", "", "")) Then Return False
         If (_LockItem Is Nothing) Then
             _LockItem = New clsLockItem(_App, GUID_Item)
         Else
@@ -769,8 +769,8 @@ Public Class clsLockItems
 
     Public Function Item_Clear_Lock(ByVal GUID_Item As String) As Boolean
         If (_App.UserRights.AllowLockItems = False) Then Return False
-        If (Not _App.User.HasRights(clsEnums.eUserRights.LockUnlockObjects, "", "", "")) Then Return False
-        Dim sql As String = "UPDATE tblLockStatus SET ID_LockType_Tmp=0, ID_LockType=0, Date_Changed=" & clsGlobalFunctions.FormatDate(Now, _App.Database.OLEDBConnection, False) & " WHERE GUID_Item=" & clsGlobalFunctions.FormatGUID(GUID_Item, _App.Database.OLEDBConnection, ",", True) & " AND (Flag_Deleted=0 OR Flag_Deleted IS NULL)"
+        If (Not _App.User.HasRights(clsEnums.eUserRights.eEditLockStatus, "", "", "")) Then Return False
+        Dim sql As String = "UPDATE tblLockStatus SET ID_LockType_Tmp=0, ID_LockType=0, Date_Changed=" & Standard.Components.clsGlobalFunctions.FormatDate(Now, _App.Database.OLEDBConnection, False) & " WHERE GUID_Item=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Item, _App.Database.OLEDBConnection, ",", True) & " AND (Flag_Deleted=0 OR Flag_Deleted IS NULL)"
         _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, sql, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
         Return True
     End Function
@@ -780,7 +780,7 @@ Public Class clsLockItems
     ''' </summary>
     Public Function Item_Delete(ByVal GUID_Item As String) As Boolean
         If (_App.UserRights.AllowLockItems = False) Then Return False
-        If (Not _App.User.HasRights(clsEnums.eUserRights.LockUnlockObjects, "", "", "")) Then Return False
+        If (Not _App.User.HasRights(clsEnums.eUserRights.eEditLockStatus, "", "", "")) Then Return False
         If (_LockItem Is Nothing) Then
             _LockItem = New clsLockItem(_App, GUID_Item)
         Else
@@ -805,25 +805,25 @@ Public Class clsLockItems
         ' With no active lock anywhere, none of the lookups below can find one, so the method
         ' stops here.
         If (i = 0) Then Return False
-        s = "GUID_Item IN (SELECT GUID_Daten FROM tblDaten WHERE GUID_Ort=" & clsGlobalFunctions.FormatGUID(GUID_Item, _App.Database.OLEDBConnection, ",", True) & ") AND ID_Locktype > 0 AND (Flag_Deleted=0 OR Flag_Deleted IS NULL)"
+        s = "GUID_Item IN (SELECT GUID_Daten FROM tblDaten WHERE GUID_Ort=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Item, _App.Database.OLEDBConnection, ",", True) & ") AND ID_Locktype > 0 AND (Flag_Deleted=0 OR Flag_Deleted IS NULL)"
         i = _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblLockStatus", s, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
         If (i > 0) Then Return True
-        s = "GUID_Item IN (SELECT GUID_Daten FROM tblTrash WHERE GUID_Ort=" & clsGlobalFunctions.FormatGUID(GUID_Item, _App.Database.OLEDBConnection, ",", True) & ") AND ID_Locktype > 0 AND (Flag_Deleted=0 OR Flag_Deleted IS NULL)"
+        s = "GUID_Item IN (SELECT GUID_Daten FROM tblTrash WHERE GUID_Ort=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Item, _App.Database.OLEDBConnection, ",", True) & ") AND ID_Locktype > 0 AND (Flag_Deleted=0 OR Flag_Deleted IS NULL)"
         i = _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblLockStatus", s, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
         If (i > 0) Then Return True
-        s = "GUID_Item IN (SELECT GUID_Herkunft FROM tblHerkunft WHERE Flag_Deleted=0 AND GUID_Ort=" & clsGlobalFunctions.FormatGUID(GUID_Item, _App.Database.OLEDBConnection, ",", True) & ") AND ID_Locktype > 0 AND (Flag_Deleted=0 OR Flag_Deleted IS NULL)"
+        s = "GUID_Item IN (SELECT GUID_Herkunft FROM tblHerkunft WHERE Flag_Deleted=0 AND GUID_Ort=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Item, _App.Database.OLEDBConnection, ",", True) & ") AND ID_Locktype > 0 AND (Flag_Deleted=0 OR Flag_Deleted IS NULL)"
         i = _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblLockStatus", s, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
         If (i > 0) Then Return True
-        s = "GUID_Item IN (SELECT GUID_Ort FROM tblGeometrie WHERE Flag_Deleted=0 AND GUID_Betreuer=" & clsGlobalFunctions.FormatGUID(GUID_Item, _App.Database.OLEDBConnection, ",", True) & ") AND ID_Locktype > 0 AND (Flag_Deleted=0 OR Flag_Deleted IS NULL)"
+        s = "GUID_Item IN (SELECT GUID_Ort FROM tblGeometrie WHERE Flag_Deleted=0 AND GUID_Betreuer=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Item, _App.Database.OLEDBConnection, ",", True) & ") AND ID_Locktype > 0 AND (Flag_Deleted=0 OR Flag_Deleted IS NULL)"
         i = _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblLockStatus", s, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
         If (i > 0) Then Return True
-        s = "GUID_Item IN (SELECT GUID_Ort FROM tblGeometrie WHERE Flag_Deleted=0 AND GUID_Paechter=" & clsGlobalFunctions.FormatGUID(GUID_Item, _App.Database.OLEDBConnection, ",", True) & ") AND ID_Locktype > 0 AND (Flag_Deleted=0 OR Flag_Deleted IS NULL)"
+        s = "GUID_Item IN (SELECT GUID_Ort FROM tblGeometrie WHERE Flag_Deleted=0 AND GUID_Paechter=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Item, _App.Database.OLEDBConnection, ",", True) & ") AND ID_Locktype > 0 AND (Flag_Deleted=0 OR Flag_Deleted IS NULL)"
         i = _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblLockStatus", s, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
         If (i > 0) Then Return True
-        s = "GUID_Item IN (SELECT GUID_Ort FROM tblGeometrie WHERE Flag_Deleted=0 AND GUID_Bearbeiter=" & clsGlobalFunctions.FormatGUID(GUID_Item, _App.Database.OLEDBConnection, ",", True) & ") AND ID_Locktype > 0 AND (Flag_Deleted=0 OR Flag_Deleted IS NULL)"
+        s = "GUID_Item IN (SELECT GUID_Ort FROM tblGeometrie WHERE Flag_Deleted=0 AND GUID_Bearbeiter=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Item, _App.Database.OLEDBConnection, ",", True) & ") AND ID_Locktype > 0 AND (Flag_Deleted=0 OR Flag_Deleted IS NULL)"
         i = _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblLockStatus", s, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
         If (i > 0) Then Return True
-        s = "GUID_Item IN (SELECT GUID_Ort FROM tblGeometrie WHERE Flag_Deleted=0 AND GUID_Eigentuemer=" & clsGlobalFunctions.FormatGUID(GUID_Item, _App.Database.OLEDBConnection, ",", True) & ") AND ID_Locktype > 0 AND (Flag_Deleted=0 OR Flag_Deleted IS NULL)"
+        s = "GUID_Item IN (SELECT GUID_Ort FROM tblGeometrie WHERE Flag_Deleted=0 AND GUID_Eigentuemer=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Item, _App.Database.OLEDBConnection, ",", True) & ") AND ID_Locktype > 0 AND (Flag_Deleted=0 OR Flag_Deleted IS NULL)"
         i = _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblLockStatus", s, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
         If (i > 0) Then Return True
         Return False

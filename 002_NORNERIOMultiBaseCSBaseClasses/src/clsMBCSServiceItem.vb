@@ -216,7 +216,7 @@ Public Class clsMBCSServiceItem
     Get
       ' The value is created on first read if blank, so the property never returns an empty
       ' string.
-      If _GUID_Item.Trim = "" Then _GUID_Item = clsGlobalFunctions.FormatGUID_Std(System.Guid.NewGuid.ToString)
+      If _GUID_Item.Trim = "" Then _GUID_Item = Standard.Components.clsGlobalFunctions.FormatGUID_Std(System.Guid.NewGuid.ToString)
       Return _GUID_Item
     End Get
   End Property
@@ -224,7 +224,7 @@ Public Class clsMBCSServiceItem
   ''' The ID is assigned at construction, so it stays stable for the item's lifetime.
   ''' </summary>
   Public Sub New()
-    _GUID_Item = clsGlobalFunctions.FormatGUID_Std(System.Guid.NewGuid.ToString)
+    _GUID_Item = Standard.Components.clsGlobalFunctions.FormatGUID_Std(System.Guid.NewGuid.ToString)
   End Sub
   Public ReadOnly Property Application As clsApplication
     Get
@@ -256,11 +256,11 @@ Public Class clsMBCSServiceItem
   Public ReadOnly Property DisplayText
     Get
       Select Case DBMS
-        Case eDBMS.SQLServer
+        Case eDBMS.eSQLServer
           Return "SQL-Server: " & InstanceName & ", Datenbank: " & DataBaseName
-        Case eDBMS.Oracle
+        Case eDBMS.eOracle
           Return "Oracle-DB: " & Hostname & ", Schema: " & DataBaseName
-        Case eDBMS.PostgreSQL
+        Case eDBMS.ePostGreSQL
           Return "PostgreSQL: " & Hostname & ", Datenbank: " & DataBaseName
         Case Else
           ' Other DBMS show "Hostname\InstanceName", which starts with a backslash when Hostname
@@ -355,11 +355,11 @@ Public Class clsMBCSServiceItem
       .FromConnectionString(Me.ConnectionString)
       Me.DBMS = .DBMS
       Select Case Me.DBMS
-        Case eDBMS.Oracle
+        Case eDBMS.eOracle
           Me.Hostname = .DataSource
           Me.DataBaseName = .UserID
           Me.InstanceName = ""
-        Case eDBMS.PostgreSQL
+        Case eDBMS.ePostGreSQL
           Me.Hostname = .DataSource
           Me.DataBaseName = .InitialCatalog
           Me.InstanceName = ""

@@ -44,7 +44,7 @@ Public Class clsMapServerFunctions
         Try
 
             Select Case oProps.DBMS
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSSQLServer
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                     If Not (oProps.ServerName = "") Then
                         Dim oCnn As SqlConnection
                         oCnn = _Acc.GetConnection_SQLClient(oProps.ServerName, oProps.InitialCatalog, oProps.IntegratedSecurity, oProps.UserID, oProps.Password, oProps.AttachDBFilename)
@@ -54,7 +54,7 @@ Public Class clsMapServerFunctions
                         Return oCnn
                     End If
 
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
                     If Not (oProps.ServerName = "") Then
                         Dim oCnn As Oracle.ManagedDataAccess.Client.OracleConnection
                         oCnn = _Acc.GetConnection_OracleClient(oProps.ServerName, oProps.UserID, oProps.Password, SetOracleToCI)
@@ -64,7 +64,7 @@ Public Class clsMapServerFunctions
                         Return oCnn
                     End If
 
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MySql
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eMySQL
                     If Not (oProps.ServerName = "") Then
                         Dim oCnn As MySql.Data.MySqlClient.MySqlConnection
                         oCnn = _Acc.GetConnection_MySql(oProps.ServerName, oProps.InitialCatalog, oProps.UserID, oProps.Password)
@@ -74,7 +74,7 @@ Public Class clsMapServerFunctions
                         Return oCnn
                     End If
 
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.PostgreSQL
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                     If Not (oProps.ServerName = "") Then
                         Dim oCnn As Npgsql.NpgsqlConnection
                         oCnn = _Acc.GetConnection_Npgsql(oProps.ServerName, oProps.InitialCatalog, oProps.UserID, oProps.Password)
@@ -199,7 +199,7 @@ Public Class clsMapServerFunctions
 
             Select Case _Acc.DBMS(oCnn)
 
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSSQLServer
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                     oSQL.Append("CASE WHEN tblDaten.Datum IS NULL THEN '' ELSE FORMAT(tblDaten.Datum,'yyyy-MM-dd-HH-mm') END AS Datum_Text, ")
 
                 Case Else

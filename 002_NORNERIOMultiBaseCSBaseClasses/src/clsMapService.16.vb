@@ -72,9 +72,9 @@ Partial Public Class clsMapService
 
         'WhereClause-> je nach Server bestimmen
         Select Case _Acc.DBMS(oLayer.Connection)
-            Case eDBMS.PostGreSQL
+            Case eDBMS.ePostGreSQL
                 strWhere = oData.WhereClauseOrte_PostGreSQL
-            Case eDBMS.Oracle
+            Case eDBMS.eOracle
                 strWhere = oData.WhereClauseOrte_Oracle
             Case Else
                 strWhere = oData.WhereClauseOrte_SQLServer

@@ -595,9 +595,9 @@ Partial Public Class clsMapService
                     End If
 
                     If clsGlobalFunctions.IsGUID(MapRequestData.GUID_Parent) Then
-                        MapRequestData.WhereClauseOrte_SQLServer = MapRequestData.WhereClauseOrte_SQLServer & " AND GUID_Parent=" & clsGlobalFunctions.FormatGUID(MapRequestData.GUID_Parent, eDBMS.MSSQL_Server, ",", True)
-                        MapRequestData.WhereClauseOrte_Oracle = MapRequestData.WhereClauseOrte_Oracle & " AND GUID_Parent=" & clsGlobalFunctions.FormatGUID(MapRequestData.GUID_Parent, eDBMS.Oracle, ",", True)
-                        MapRequestData.WhereClauseOrte_PostGreSQL = MapRequestData.WhereClauseOrte_PostGreSQL & " AND GUID_Parent=" & clsGlobalFunctions.FormatGUID(MapRequestData.GUID_Parent, eDBMS.PostgreSQL, ",", True)
+                        MapRequestData.WhereClauseOrte_SQLServer = MapRequestData.WhereClauseOrte_SQLServer & " AND GUID_Parent=" & clsGlobalFunctions.FormatGUID(MapRequestData.GUID_Parent, eDBMS.eSQLServer, ",", True)
+                        MapRequestData.WhereClauseOrte_Oracle = MapRequestData.WhereClauseOrte_Oracle & " AND GUID_Parent=" & clsGlobalFunctions.FormatGUID(MapRequestData.GUID_Parent, eDBMS.eOracle, ",", True)
+                        MapRequestData.WhereClauseOrte_PostGreSQL = MapRequestData.WhereClauseOrte_PostGreSQL & " AND GUID_Parent=" & clsGlobalFunctions.FormatGUID(MapRequestData.GUID_Parent, eDBMS.ePostGreSQL, ",", True)
                     End If
                     If MapRequestData.ID_Ortstyp > 0 Then
                         MapRequestData.WhereClauseOrte_Oracle = MapRequestData.WhereClauseOrte_Oracle & " AND GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrie WHERE Flag_Deleted=0 AND ID_Ortstyp=" & CStr(MapRequestData.ID_Ortstyp) & ")"
@@ -702,19 +702,19 @@ Partial Public Class clsMapService
                     End If
                     If clsGlobalFunctions.IsGUID(MapRequestData.GUID_Parent) Then
                         If MapRequestData.WhereClauseOrte_SQLServer.Trim() <> "" Then
-                            MapRequestData.WhereClauseOrte_SQLServer = MapRequestData.WhereClauseOrte_SQLServer & " AND GUID_Parent=" & clsGlobalFunctions.FormatGUID(MapRequestData.GUID_Parent, eDBMS.MSSQL_Server, ",", True)
+                            MapRequestData.WhereClauseOrte_SQLServer = MapRequestData.WhereClauseOrte_SQLServer & " AND GUID_Parent=" & clsGlobalFunctions.FormatGUID(MapRequestData.GUID_Parent, eDBMS.eSQLServer, ",", True)
                         Else
-                            MapRequestData.WhereClauseOrte_SQLServer = "GUID_Parent=" & clsGlobalFunctions.FormatGUID(MapRequestData.GUID_Parent, eDBMS.MSSQL_Server, ",", True)
+                            MapRequestData.WhereClauseOrte_SQLServer = "GUID_Parent=" & clsGlobalFunctions.FormatGUID(MapRequestData.GUID_Parent, eDBMS.eSQLServer, ",", True)
                         End If
                         If MapRequestData.WhereClauseOrte_Oracle.Trim() <> "" Then
-                            MapRequestData.WhereClauseOrte_Oracle = MapRequestData.WhereClauseOrte_Oracle & " AND GUID_Parent=" & clsGlobalFunctions.FormatGUID(MapRequestData.GUID_Parent, eDBMS.Oracle, ",", True)
+                            MapRequestData.WhereClauseOrte_Oracle = MapRequestData.WhereClauseOrte_Oracle & " AND GUID_Parent=" & clsGlobalFunctions.FormatGUID(MapRequestData.GUID_Parent, eDBMS.eOracle, ",", True)
                         Else
-                            MapRequestData.WhereClauseOrte_Oracle = "GUID_Parent=" & clsGlobalFunctions.FormatGUID(MapRequestData.GUID_Parent, eDBMS.Oracle, ",", True)
+                            MapRequestData.WhereClauseOrte_Oracle = "GUID_Parent=" & clsGlobalFunctions.FormatGUID(MapRequestData.GUID_Parent, eDBMS.eOracle, ",", True)
                         End If
                         If MapRequestData.WhereClauseOrte_PostGreSQL.Trim() <> "" Then
-                            MapRequestData.WhereClauseOrte_PostGreSQL = MapRequestData.WhereClauseOrte_PostGreSQL & " AND GUID_Parent=" & clsGlobalFunctions.FormatGUID(MapRequestData.GUID_Parent, eDBMS.PostgreSQL, ",", True)
+                            MapRequestData.WhereClauseOrte_PostGreSQL = MapRequestData.WhereClauseOrte_PostGreSQL & " AND GUID_Parent=" & clsGlobalFunctions.FormatGUID(MapRequestData.GUID_Parent, eDBMS.ePostGreSQL, ",", True)
                         Else
-                            MapRequestData.WhereClauseOrte_PostGreSQL = "GUID_Parent=" & clsGlobalFunctions.FormatGUID(MapRequestData.GUID_Parent, eDBMS.PostgreSQL, ",", True)
+                            MapRequestData.WhereClauseOrte_PostGreSQL = "GUID_Parent=" & clsGlobalFunctions.FormatGUID(MapRequestData.GUID_Parent, eDBMS.ePostGreSQL, ",", True)
                         End If
                     End If
                     XMLResult = GetWFSFeature(MapRequestData, ConfigMapServer)

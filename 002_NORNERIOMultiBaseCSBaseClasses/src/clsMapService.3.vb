@@ -107,9 +107,9 @@ Partial Public Class clsMapService
         ' The request carries one where clause per DBMS dialect. Any DBMS other than
         ' PostgreSQL or Oracle uses the SQL Server form.
         Select Case _Acc.DBMS(oLayer.Connection)
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.PostGreSQL
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                 sWhereClause = oData.WhereClauseOrte_PostGreSQL
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
                 sWhereClause = oData.WhereClauseOrte_Oracle
             Case Else
                 sWhereClause = oData.WhereClauseOrte_SQLServer

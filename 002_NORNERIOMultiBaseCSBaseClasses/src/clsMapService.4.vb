@@ -28,9 +28,9 @@ Partial Public Class clsMapService
         Dim objArea As Geometry = Nothing
 
         Select Case _Acc.DBMS(oLayer.Connection)
-            Case eDBMS.PostGreSQL
+            Case eDBMS.ePostGreSQL
                 SQLWhereClause = oData.WhereClauseOrte_PostGreSQL
-            Case eDBMS.Oracle
+            Case eDBMS.eOracle
                 SQLWhereClause = oData.WhereClauseOrte_Oracle
             Case Else
                 SQLWhereClause = oData.WhereClauseOrte_SQLServer

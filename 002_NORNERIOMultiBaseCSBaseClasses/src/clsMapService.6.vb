@@ -323,11 +323,11 @@ Partial Public Class clsMapService
 
         Select Case _Acc.DBMS(oLayer.Connection)
 
-            Case eDBMS.PostgreSql
+            Case eDBMS.ePostGreSQL
 
                 sFilterFlaechenschnitt = oData.WhereClauseOrte_PostGreSQL
 
-            Case eDBMS.Oracle
+            Case eDBMS.eOracle
 
                 sFilterFlaechenschnitt = oData.WhereClauseOrte_Oracle
 

@@ -210,7 +210,7 @@ Partial Public Class clsMasterData
         If Not _App.Database.OLEDBConnection Is Nothing Then
             ' Detail field definitions are read only for non-PostgreSQL databases, so under
             ' PostgreSQL any code that reads _DatasetDetailFields must handle Nothing.
-            If Not DBMS = eDBMS.PostgreSQL Then
+            If Not DBMS = eDBMS.ePostGreSQL Then
                 ' The query runs on the current connection with the open transaction passed
                 ' along. The ID_Referenz values listed here are excluded from the detail types
                 ' for every master-data list.
@@ -260,7 +260,7 @@ Partial Public Class clsMasterData
                 ' Under MS Access the user columns ID_User and Benutzer are left out. Every
                 ' other DBMS gets them.
                 Select Case DBMS
-                    Case eDBMS.MSAccess
+                    Case eDBMS.eAccess
                         _StdFields.AddItemsToCollection _
                             ("ID_SQL,Tabelle,Bezeichnung,Beschreibung,SQL-Statement", ",")
                     Case Else : _StdFields.AddItemsToCollection _

@@ -78,7 +78,7 @@ Partial Public Class clsMasterData
                 ' PostgreSQL gets none of the four ASB text columns. Every other DBMS, Access
                 ' included, gets all four with their captions.
                 Select Case DBMS
-                    Case eDBMS.PostgreSQL
+                    Case eDBMS.ePostGreSQL
 
                     Case Else
                         _AllFields.AddItemsToCollection("ASB_BiologieOekologie,ASB_VerbreitungHerkunft,ASB_BemerkungTaxonomie,ASB_Erscheinung", ",")
@@ -99,7 +99,7 @@ Partial Public Class clsMasterData
                             Select Case DBMS
                                 ' On Access the flag is always False. The loop still walks every
                                 ' detail row but never adds an ASB detail column.
-                                Case eDBMS.Access
+                                Case eDBMS.eAccess
                                     lFlagASBShouldBeShown = False
 
                                 Case Else
@@ -156,7 +156,7 @@ Partial Public Class clsMasterData
             ' other DBMS gets both.
             Case clsEnums.eMasterData.Benutzerdefiniertes_SQL_Statement
                 Select Case DBMS
-                    Case eDBMS.Access
+                    Case eDBMS.eAccess
                         _AllFields.AddItemsToCollection("ID_SQL,Tabelle,Bezeichnung,Beschreibung,SQL-Statement", ",")
                     Case Else
                         _AllFields.AddItemsToCollection("ID_SQL,Tabelle,Bezeichnung,Beschreibung,SQL-Statement,ID_User,Benutzer", ",")
@@ -169,7 +169,7 @@ Partial Public Class clsMasterData
                 ' in this method. Access, and any DBMS not listed, gets none of the BirdBase or
                 ' BatBase observer columns.
                 Select Case _App.Database.DBMS
-                    Case eDBMS.PostgreSQL, eDBMS.SQLite, eDBMS.MySQL, eDBMS.SQLServer
+                    Case eDBMS.ePostGreSQL, eDBMS.eSQLite, eDBMS.eMySQL, eDBMS.eSQLServer
                         ' The BirdBase edition takes precedence. When it applies, the BatBase
                         ' columns are not added even if the BatBase module is switched on, so the
                         ' two sets never appear together.
@@ -448,7 +448,7 @@ Partial Public Class clsMasterData
                 ' not in this list, unlike the observer case, so it does not get these two columns
                 ' here.
                 Select Case _App.Database.DBMS
-                    Case eDBMS.PostgreSQL, eDBMS.SQLite, eDBMS.MySQL
+                    Case eDBMS.ePostGreSQL, eDBMS.eSQLite, eDBMS.eMySQL
                         _AllFields.AddItemsToCollection("Land,Sprache", ",")
                 End Select
 
@@ -457,7 +457,7 @@ Partial Public Class clsMasterData
                 ' The four ring-count columns are added only for PostgreSQL, SQLite and MySQL.
                 ' SQLServer and Access show the ring series without them.
                 Select Case _App.Database.DBMS
-                    Case eDBMS.PostgreSQL, eDBMS.SQLite, eDBMS.MySQL
+                    Case eDBMS.ePostGreSQL, eDBMS.eSQLite, eDBMS.eMySQL
                         _AllFields.AddItemsToCollection("Anzahl Ringe,Anzahl verwendet,Anzahl verloren,Anzahl ausgegeben", ",")
                 End Select
 

@@ -70,7 +70,7 @@ Partial Public Class clsMasterData
                 End If
 
                 Select Case DBMS
-                    Case eDBMS.MSAccess
+                    Case eDBMS.eAccess
                         Dim sRVNested As String = ""
                         sRVNested &= "(((("
                         If _IsJoinArtenMemos Then sRVNested &= "("
@@ -113,7 +113,7 @@ Partial Public Class clsMasterData
                     ' row are therefore missing there but kept on the other systems. GROUP BY
                     ' follows the filter and collapses the result to one row per group,
                     ' however many mappings it has.
-                    Case eDBMS.MariaDB
+                    Case eDBMS.eMySQL
                         oStringBuilder.Append(" FROM tblSpezielleArtengruppen")
                         oStringBuilder.Append(" INNER JOIN tblArtengruppenMapping ON tblSpezielleArtengruppen.ID_SpezielleGruppe = tblArtengruppenMapping.ID_SpezielleGruppe")
                         oStringBuilder.Append(" LEFT OUTER JOIN tblKategorie ON tblSpezielleArtengruppen.ID_Kategorie = tblKategorie.ID_Kategorie")
@@ -121,7 +121,7 @@ Partial Public Class clsMasterData
                             oStringBuilder.Append(" WHERE (" & sWhereClause & ")")
                         End If
                         oStringBuilder.Append(" GROUP BY tblSpezielleArtengruppen.ID_SpezielleGruppe")
-                    Case eDBMS.MSAccess
+                    Case eDBMS.eAccess
                         oStringBuilder.Append(" FROM tblSpezielleArtengruppen")
                         oStringBuilder.Append(" LEFT OUTER JOIN tblKategorie ON tblSpezielleArtengruppen.ID_Kategorie = tblKategorie.ID_Kategorie#)#")
                         If sWhereClause <> "" Then
@@ -159,7 +159,7 @@ Partial Public Class clsMasterData
                 Select Case DBMS
                     ' Nothing is added on MS Access. A filter or select list naming tblUser
                     ' columns therefore works only on the other systems.
-                    Case eDBMS.MSAccess
+                    Case eDBMS.eAccess
                     Case Else
                         oStringBuilder.Append(" LEFT OUTER JOIN tblUser ON tblUserSQL.ID_User = tblUser.ID_User")
                 End Select
@@ -182,7 +182,7 @@ Partial Public Class clsMasterData
                 ' parentheses. They are added only on the listed systems, so a filter or
                 ' select list using their aliases works only there.
                 Select Case _App.Database.DBMS
-                    Case eDBMS.MySQL, eDBMS.MariaDB, eDBMS.PostGres, eDBMS.Oracle12
+                    Case eDBMS.eMySQL, eDBMS.eMySQL, eDBMS.ePostGreSQL, eDBMS.eOracle
                         oStringBuilder.Append(" LEFT OUTER JOIN tblBeobachter tblBeobachterVerweis ON tblBeobachter.GUID_VerweisBeobachter=tblBeobachterVerweis.GUID_Beobachter")
                         oStringBuilder.Append(" LEFT OUTER JOIN tblBeobachter tblBeobachterAnsprechberinger ON tblBeobachter.GUID_Ansprechberinger=tblBeobachterAnsprechberinger.GUID_Beobachter")
                         oStringBuilder.Append(" LEFT OUTER JOIN tblUserRefList tblBeringerStatus ON tblBeobachter.ID_BeringerStatus=tblBeringerStatus.ID_URef")
@@ -202,7 +202,7 @@ Partial Public Class clsMasterData
                 oStringBuilder.Append(")")
 
                 Select Case DBMS
-                    Case eDBMS.MSAccess
+                    Case eDBMS.eAccess
                         Dim sRVNested As String = ""
                         ' Three "(" match the three marked joins above: owner, lock status and
                         ' lock type.
@@ -219,7 +219,7 @@ Partial Public Class clsMasterData
                 oStringBuilder.Append(" FROM tblBeobachter")
 
                 Select Case _App.Database.DBMS
-                    Case eDBMS.MySQL, eDBMS.MariaDB, eDBMS.PostGres, eDBMS.Oracle12
+                    Case eDBMS.eMySQL, eDBMS.eMySQL, eDBMS.ePostGreSQL, eDBMS.eOracle
                         oStringBuilder.Append(" LEFT OUTER JOIN tblRegionen ON tblBeobachter.GUID_Region=tblRegionen.GUID_Region")
                         oStringBuilder.Append(" LEFT OUTER JOIN tblSprache ON tblBeobachter.ID_Sprache=tblSprache.ID_Sprache")
                         oStringBuilder.Append(" LEFT OUTER JOIN tblUserRefList tblBeobachterAdressierung ON tblBeobachter.ID_Adressierung=tblBeobachterAdressierung.ID_URef")
@@ -277,7 +277,7 @@ Partial Public Class clsMasterData
                 oStringBuilder.Append(")")
 
                 Select Case DBMS
-                    Case eDBMS.MSAccess
+                    Case eDBMS.eAccess
                         Dim sRVNested As String = ""
                         sRVNested &= "(((("
                         ' Four "(" match the four marked joins of this case.
@@ -365,12 +365,12 @@ Partial Public Class clsMasterData
             Case eMasterData.Region
                 'mit ISNULL() ist auch der Fall behandelt, dass immer wieder ein Leerwert in tblGeometrie bzw. tblDaten auftaucht, ohne dass dieser mit üblichen Mitteln wie SQL, MultiDBReplace() usw. wieder ausgemerzt werden könnte
                 Select Case _App.Database.DBMS
-                    Case eDBMS.Oracle12
+                    Case eDBMS.eOracle
                         ' Oracle stores '' as NULL, so comparing against '' would never be
                         ' true. A single blank serves as the substitute value instead. UNION
                         ' already removes duplicates across both tables.
                         oStringBuilder.Append(" FROM (SELECT DISTINCT Region FROM tblDaten UNION SELECT DISTINCT Region FROM tblGeometrie) A WHERE NOT NVL(A.Region,' ') = ' '")
-                    Case eDBMS.PostGres
+                    Case eDBMS.ePostGreSQL
                         oStringBuilder.Append(" FROM (SELECT DISTINCT Region FROM tblDaten UNION SELECT DISTINCT Region FROM tblGeometrie) A WHERE NOT COALESCE(A.Region,'') = ''")
                     Case Else
                         oStringBuilder.Append(" FROM (SELECT DISTINCT Region FROM tblDaten UNION SELECT DISTINCT Region FROM tblGeometrie) A WHERE NOT ISNULL(A.Region,'') = ''")
@@ -385,12 +385,12 @@ Partial Public Class clsMasterData
             Case eMasterData.Quelle
                 'mit ISNULL() ist auch der Fall behandelt, dass immer wieder ein Leerwert in tblGeometrie bzw. tblDaten auftaucht, ohne dass dieser mit üblichen Mitteln wie SQL, MultiDBReplace() usw. wieder ausgemerzt werden könnte
                 Select Case _App.Database.DBMS
-                    Case eDBMS.Oracle12
+                    Case eDBMS.eOracle
                         ' Unlike Region, there is no DISTINCT here. Each tblDaten row with a
                         ' source comes back unless the caller's select list removes
                         ' duplicates.
                         oStringBuilder.Append(" FROM tblDaten WHERE NOT NVL(Quelle,' ') = ' '")
-                    Case eDBMS.PostGres
+                    Case eDBMS.ePostGreSQL
                         oStringBuilder.Append(" FROM tblDaten WHERE NOT COALESCE(Quelle,'') = ''")
                     Case Else
                         oStringBuilder.Append(" FROM tblDaten WHERE NOT ISNULL(Quelle,'') = ''")
@@ -403,9 +403,9 @@ Partial Public Class clsMasterData
             Case eMasterData.Gewaesser
                 'mit ISNULL() ist auch der Fall behandelt, dass immer wieder ein Leerwert in tblGeometrie bzw. tblDaten auftaucht, ohne dass dieser mit üblichen Mitteln wie SQL, MultiDBReplace() usw. wieder ausgemerzt werden könnte
                 Select Case _App.Database.DBMS
-                    Case eDBMS.Oracle12
+                    Case eDBMS.eOracle
                         oStringBuilder.Append(" FROM tblGeometrie WHERE NOT NVL(Gewaesser,' ') = ' '")
-                    Case eDBMS.PostGres
+                    Case eDBMS.ePostGreSQL
                         oStringBuilder.Append(" FROM tblGeometrie WHERE NOT COALESCE(Gewaesser,'') = ''")
                     Case Else
                         oStringBuilder.Append(" FROM tblGeometrie WHERE NOT ISNULL(Gewaesser,'') = ''")
@@ -469,7 +469,7 @@ Partial Public Class clsMasterData
 
 
                 Select Case DBMS
-                    Case eDBMS.MSAccess
+                    Case eDBMS.eAccess
                         Dim sRVNested As String = ""
                         ' Three "(" cover the three fixed marked joins here, one fewer than
                         ' the species case, because the tblArtenParent join is absent. Each
@@ -839,7 +839,7 @@ Partial Public Class clsMasterData
         ' connection, not from DBMS.
         If _App.Database.OLEDBConnection IsNot Nothing Then
             Select Case _App.NetObjects.Access.DBMS(_App.Database.OLEDBConnection)
-                Case eDBMS.MSAccess
+                Case eDBMS.eAccess
                     ' This changes the builder in place, so the result needs no assignment. It
                     ' also rewrites any "LEFT OUTER JOIN" inside the caller's filter.
                     oStringBuilder.Replace("LEFT OUTER JOIN", "LEFT JOIN")

@@ -252,11 +252,11 @@ Partial Public Class clsMasterData
                     ' column. For any other DBMS value this branch appends nothing, so the field
                     ' is silently left out of the result.
                     Select Case Me._App.NetObjects.Access.DBMS(Me._App.Database.OLEDBConnection)
-                      Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access2000
+                      Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess
                         SQL.Append("(SELECT MIN(Wert_Bit) FROM tblArtenDetails WHERE ID_Art=tblArten.ID_Art AND ID_Bundesland=" & Bundesland & " AND tblArtenDetails.ID_Referenz=" & RowDetailField.Item("ID_Referenz") & ") AS '" & FieldName & "',")
-                      Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLServer2005OrHigher
+                      Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                         SQL.Append("(SELECT MIN(Wert_Bit) FROM tblArtenDetails WHERE ID_Art=tblArten.ID_Art AND ID_Bundesland=" & Bundesland & " AND tblArtenDetails.ID_Referenz=" & RowDetailField.Item("ID_Referenz") & ") AS '" & FieldName & "',")
-                      Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MySQL, NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLite
+                      Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eMySQL, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLite
                         ' On MySQL and SQLite the bit value is cast to INT for MIN and cast back
                         ' to BIT, so the aggregate is not applied to the bit column directly. The
                         ' other branches use MIN(Wert_Bit) as is.
@@ -275,7 +275,7 @@ Partial Public Class clsMasterData
                     ' subquery takes no MIN.
                     If Me._App.Database.OLEDBConnection Is Nothing = False Then
                       Select Case Me._App.NetObjects.Access.DBMS(Me._App.Database.OLEDBConnection)
-                        Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access2000
+                        Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess
                         Case Else
                           SQL.Append("(SELECT Wert_Memo FROM tblArtenDetails WHERE ID_Art=tblArten.ID_Art AND ID_Bundesland=" & Bundesland & " AND tblArtenDetails.ID_Referenz=" & RowDetailField.Item("ID_Referenz") & ") AS '" & FieldName & "',")
                       End Select
@@ -363,7 +363,7 @@ Partial Public Class clsMasterData
       Case clsEnums.eMasterData.SpezielleArtengruppe
 
         Select Case DBMS()
-          Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MySQL
+          Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eMySQL
             ' On MySQL every column is wrapped in an aggregate, and the species count comes from
             ' COUNT(tblArtengruppenMapping.ID_Art) in the main query instead of a correlated
             ' subquery. Flag_Visible is cast to INT before MIN. Both branches must keep the same
@@ -412,7 +412,7 @@ Partial Public Class clsMasterData
         SQL.Append("SELECT tblUserSQL.ID_SQL,tblUserSQL.ID_TableType AS 'ID_TableType',tblUserSQL.SQLName AS 'Bezeichnung',tblUserSQL.Description AS 'Beschreibung',tblUserSQL.SQLStatement AS 'SQL-Statement',")
         ' Access2000 has no owner columns here.
         Select Case DBMS()
-          Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access2000
+          Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess
           Case Else
             ' Other DBMS values add the owner columns.
             SQL.Append("tblUserSQL.ID_User AS 'ID_User',tblUser.UserName AS 'Benutzer',")
@@ -447,7 +447,7 @@ Partial Public Class clsMasterData
         ' lookup tables for exactly the same cases.
         Select Case Me._App.Database.DBMS
 
-          Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MySQL, NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLite, NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLServer2005OrHigher, NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access2010
+          Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eMySQL, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLite, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess
             ' BirdBase edition takes precedence. The BatBase columns are added only when the
             ' edition is not BirdBase and the BatBase module option is on, so the two column sets
             ' never appear together.
@@ -502,7 +502,7 @@ Partial Public Class clsMasterData
         SQL.Append("tblBeobachter.Namenszusatz AS 'Namenszusatz', tblBeobachter.Inschrift AS 'Inschrift', tblBeobachter.Flag_Kontakt AS 'Kontakt',")
         SQL.Append("tblBeobachterAdressierung.ItemValue AS 'Adressierung',")
         Select Case Me._App.Database.DBMS
-          Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MySQL, NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLite, NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLServer2005OrHigher
+          Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eMySQL, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLite, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
             ' Sprache and Land are only selected for these three DBMS. Access databases get
             ' neither column here.
             SQL.Append("tblSprache.Sprache AS 'Sprache', tblRegionen.Region AS 'Land',")
@@ -1604,7 +1604,7 @@ Partial Public Class clsMasterData
 
         ' Only these DBMS values get the count columns.
         Select Case Me._App.Database.DBMS
-          Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MySQL, NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLite, NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLServer2005OrHigher
+          Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eMySQL, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLite, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
             ' The ring counts per series are only added for MySQL, SQLite and
             ' SQLServer2005OrHigher. The last count counts every ring that has an observer,
             ' whatever its ID_Ringverwendung. The 522 and 521 filters count only rings with
@@ -2700,7 +2700,7 @@ Partial Public Class clsMasterData
       ' UpdateDataBaseFlagFields runs only for SQLServer2005OrHigher and Access2010, with
       ' List_NoDisplayFields as its list. For the other DBMS values the list built above is never
       ' used.
-      Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLServer2005OrHigher, NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access2010
+      Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess
         ' An empty string is passed as the second argument.
         Me._App.NetObjects.Functions.UpdateDataBaseFlagFields(Me._Dataset, "", List_NoDisplayFields)
     End Select

@@ -13,17 +13,17 @@ Partial Public Class clsMasterData
     Public Function CheckWhereClause(sWhereClause As String) As String
         Dim SQL As New Text.StringBuilder
         Select Case _App.Database.DBMS
-            Case Standard.BaseClasses.Enums.eDBMS.Oracle
+            Case Standard.BaseClasses.Enums.eDBMS.eOracle
                 SQL.Append("SELECT * ")
                 SQL.Append(Me.GetSQLPart(sWhereClause))
                 SQL.Append(" AND ROWNUM < 2")
 
-            Case Standard.BaseClasses.Enums.eDBMS.MySQL
+            Case Standard.BaseClasses.Enums.eDBMS.eMySQL
                 SQL.Append("SELECT * ")
                 SQL.Append(Me.GetSQLPart(sWhereClause))
                 SQL.Append(" LIMIT 1")
 
-            Case Standard.BaseClasses.Enums.eDBMS.PostgreSQL
+            Case Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                 SQL.Append("SELECT TOP (1) * ")
                 SQL.Append(Me.GetSQLPart(sWhereClause))
 
@@ -254,7 +254,7 @@ Partial Public Class clsMasterData
             If _App.Database.OLEDBConnection Is Nothing Then Return False
 
             If _App.UserRights.ID_Owner = 0 Then Return False
-            If Not _App.User.HasRights(clsEnums.eUserRights.MasterdataEditAllItems, "", "", "") Then Return False
+            If Not _App.User.HasRights(clsEnums.eUserRights.eEditOffiziellStatus, "", "", "") Then Return False
 
             Select Case _Type
                 Case clsEnums.eMasterData.Beobachter, clsEnums.eMasterData.Herkunft, clsEnums.eMasterData.Sammlung, clsEnums.eMasterData.Atlas

@@ -44,7 +44,7 @@ Partial Public Class clsMemoryData
                     ' Cached entries therefore assume a single database for as long as the
                     ' cache lives.
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer, Enums.eDBMS.SqlServerCe
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact
                             ' RTRIM(LTRIM()) strips stored leading and trailing spaces so the
                             ' column compares equal to Value.Trim. The SQL trims remove only
                             ' spaces, while String.Trim removes all white space. A stored
@@ -63,7 +63,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.UserFields
                     If (Value.Trim = "") Then Return 0
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer, Enums.eDBMS.SqlServerCe
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_UF", "tblUserFields", "RTRIM(LTRIM(UPPER(UserField))) LIKE UPPER(" & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
                         Case Else
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_UF", "tblUserFields", "RTRIM(LTRIM(UserField)) LIKE " & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
@@ -76,7 +76,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.UserRefList
                     If (Value.Trim = "") Then Return 0
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer, Enums.eDBMS.SqlServerCe
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "RTRIM(LTRIM(UPPER(ItemValue))) LIKE UPPER(" & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
                         Case Else
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "RTRIM(LTRIM(ItemValue)) LIKE " & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
@@ -84,7 +84,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.Toleranz
                     If (Value.Trim = "") Then Return 0
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer, Enums.eDBMS.SqlServerCe
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact
                             ' The column searched depends on the edition. BirdBase matches
                             ' against the BirdBase column and every other edition against the
                             ' Toleranz column, and ID_Toleranz is returned in both cases. The
@@ -107,7 +107,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.Gewaessertyp
                     If (Value.Trim = "") Then Return 0
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer, Enums.eDBMS.SqlServerCe
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_Gewaessertyp", "tblGewaessertyp", "RTRIM(LTRIM(UPPER(Gewaessertyp))) LIKE UPPER(" & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
                         Case Else
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_Gewaessertyp", "tblGewaessertyp", "RTRIM(LTRIM(Gewaessertyp)) LIKE " & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
@@ -118,7 +118,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.LRT, eMemoryDataType.LRTwithCode
                     If (Value.Trim = "") Then Return 0
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer, Enums.eDBMS.SqlServerCe
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_LRT", "tblFFHLRT", "RTRIM(LTRIM(UPPER(Bezeichnung))) LIKE UPPER(" & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
                         Case Else
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_LRT", "tblFFHLRT", "RTRIM(LTRIM(Bezeichnung)) LIKE " & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
@@ -126,7 +126,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.LRTArtenListe
                     If (Value.Trim = "") Then Return 0
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer, Enums.eDBMS.SqlServerCe
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact
                             ' The column is Bezeichnung, as for LRT, but the table is
                             ' tblFFHLRTArtenListen. The same text can therefore yield
                             ' different IDs for LRT and LRTArtenListe.
@@ -137,7 +137,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.Besatz
                     If (Value.Trim = "") Then Return 0
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer, Enums.eDBMS.SqlServerCe
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_Besatz", "tblBesatz", "RTRIM(LTRIM(UPPER(Besatz))) LIKE UPPER(" & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
                         Case Else
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_Besatz", "tblBesatz", "RTRIM(LTRIM(Besatz)) LIKE " & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
@@ -145,7 +145,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.Revierstatus
                     If (Value.Trim = "") Then Return 0
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer, Enums.eDBMS.SqlServerCe
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_Revierstatus", "tblRevierstatus", "RTRIM(LTRIM(UPPER(Revierstatus))) LIKE UPPER(" & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
                         Case Else
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_Revierstatus", "tblRevierstatus", "RTRIM(LTRIM(Revierstatus)) LIKE " & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
@@ -153,7 +153,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.Habitat
                     If (Value.Trim = "") Then Return 0
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer, Enums.eDBMS.SqlServerCe
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_Habitat", "tblHabitat", "RTRIM(LTRIM(UPPER(Habitat))) LIKE UPPER(" & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
                         Case Else
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_Habitat", "tblHabitat", "RTRIM(LTRIM(Habitat)) LIKE " & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
@@ -161,7 +161,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.Landschaftstyp
                     If (Value.Trim = "") Then Return 0
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer, Enums.eDBMS.SqlServerCe
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_Landschaftstyp", "tblLandschaftstyp", "RTRIM(LTRIM(UPPER(Landschaftstyp))) LIKE UPPER(" & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
                         Case Else
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_Landschaftstyp", "tblLandschaftstyp", "RTRIM(LTRIM(Landschaftstyp)) LIKE " & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
@@ -169,7 +169,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.Kastentyp
                     If (Value.Trim = "") Then Return 0
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer, Enums.eDBMS.SqlServerCe
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_Kastentyp", "tblKastentyp", "RTRIM(LTRIM(UPPER(Kastentyp))) LIKE UPPER(" & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
                         Case Else
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_Kastentyp", "tblKastentyp", "RTRIM(LTRIM(Kastentyp)) LIKE " & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
@@ -177,7 +177,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.Ortstyp
                     If (Value.Trim = "") Then Return 0
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer, Enums.eDBMS.SqlServerCe
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_Ortstyp", "tblOrtstyp", "RTRIM(LTRIM(UPPER(Ortstyp))) LIKE UPPER(" & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
                         Case Else
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_Ortstyp", "tblOrtstyp", "RTRIM(LTRIM(Ortstyp)) LIKE " & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
@@ -185,7 +185,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.Nachweistyp
                     If (Value.Trim = "") Then Return 0
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer, Enums.eDBMS.SqlServerCe
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact
                             ' Either the full name or Kuerzel may match, and FormatValue is
                             ' called twice with the same arguments to fill both sides of the
                             ' OR. If the text equals one row's name and another row's Kuerzel,
@@ -200,7 +200,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.Verhalten
                     If (Value.Trim = "") Then Return 0
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer, Enums.eDBMS.SqlServerCe
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_Verhalten", "tblVerhalten", "RTRIM(LTRIM(UPPER(Verhalten))) LIKE UPPER(" & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & ") OR RTRIM(LTRIM(UPPER(Kuerzel))) LIKE UPPER(" & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
                         Case Else
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_Verhalten", "tblVerhalten", "RTRIM(LTRIM(Verhalten)) LIKE " & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & " OR RTRIM(LTRIM(Kuerzel)) LIKE " & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
@@ -208,7 +208,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.Reproduktion
                     If (Value.Trim = "") Then Return 0
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer, Enums.eDBMS.SqlServerCe
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_Reproduktion", "tblReproduktion", "RTRIM(LTRIM(UPPER(Reproduktion))) LIKE UPPER(" & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & ") OR RTRIM(LTRIM(UPPER(Kuerzel))) LIKE UPPER(" & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
                         Case Else
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_Reproduktion", "tblReproduktion", "RTRIM(LTRIM(Reproduktion)) LIKE " & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & " OR RTRIM(LTRIM(Kuerzel)) LIKE " & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
@@ -216,7 +216,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.Quartiertyp
                     If (Value.Trim = "") Then Return 0
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer, Enums.eDBMS.SqlServerCe
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_Quartiertyp", "tblQuartiertyp", "RTRIM(LTRIM(UPPER(Quartiertyp))) LIKE UPPER(" & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & ") OR RTRIM(LTRIM(UPPER(Kuerzel))) LIKE UPPER(" & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
                         Case Else
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_Quartiertyp", "tblQuartiertyp", "RTRIM(LTRIM(Quartiertyp)) LIKE " & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & " OR RTRIM(LTRIM(Kuerzel)) LIKE " & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
@@ -224,7 +224,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.Einheit
                     If (Value.Trim = "") Then Return 0
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer, Enums.eDBMS.SqlServerCe
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact
                             ' The table name is tblEinheiten, while the matched columns are
                             ' Einheit and Kuerzel.
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_Einheit", "tblEinheiten", "RTRIM(LTRIM(UPPER(Einheit))) LIKE UPPER(" & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & ") OR RTRIM(LTRIM(UPPER(Kuerzel))) LIKE UPPER(" & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
@@ -234,7 +234,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.BatBaseKuerzel
                     If (Value.Trim = "") Then Return 0
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer, Enums.eDBMS.SqlServerCe
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact
                             ' Only rows with ID_Referenz=64 are searched, so the same text
                             ' stored under another ID_Referenz is ignored. The result is
                             ' ID_Art from tblArtenDetails, not the ID of the detail row.
@@ -245,7 +245,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.Biotoplisten
                     If (Value.Trim = "") Then Return 0
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer, Enums.eDBMS.SqlServerCe
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_Biotop", "tblBiotop", "RTRIM(LTRIM(UPPER(Biotop))) LIKE UPPER(" & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
                         Case Else
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_Biotop", "tblBiotop", "RTRIM(LTRIM(Biotop)) LIKE " & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
@@ -253,7 +253,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.Kategorien
                     If (Value.Trim = "") Then Return 0
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer, Enums.eDBMS.SqlServerCe
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_Kategorie", "tblKategorie", "RTRIM(LTRIM(UPPER(Kategorie))) LIKE UPPER(" & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
                         Case Else
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_Kategorie", "tblKategorie", "RTRIM(LTRIM(Kategorie)) LIKE " & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
@@ -261,7 +261,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.Artengruppen
                     If (Value.Trim = "") Then Return 0
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer, Enums.eDBMS.SqlServerCe
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact
                             ' Either Gruppe or Gruppe_wiss may match, so a group can be found
                             ' by either of its two names. If they hit different rows, DLookup
                             ' decides which ID is returned.
@@ -272,7 +272,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.SpezielleArtengruppen
                     If (Value.Trim = "") Then Return 0
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer, Enums.eDBMS.SqlServerCe
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_SpezielleGruppe", "tblSpezielleArtengruppen", "RTRIM(LTRIM(UPPER(Artengruppe))) LIKE UPPER(" & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
                         Case Else
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_SpezielleGruppe", "tblSpezielleArtengruppen", "RTRIM(LTRIM(Artengruppe)) LIKE " & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
@@ -283,7 +283,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.FundTyp
                     If (Value.Trim = "") Then Return 0
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer, Enums.eDBMS.SqlServerCe
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "ID_UF=66 AND RTRIM(LTRIM(UPPER(ItemValue))) LIKE UPPER(" & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
                         Case Else
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "ID_UF=66 AND RTRIM(LTRIM(ItemValue)) LIKE " & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
@@ -291,7 +291,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.AliasTyp
                     If (Value.Trim = "") Then Return 0
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer, Enums.eDBMS.SqlServerCe
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "ID_UF=89 AND RTRIM(LTRIM(UPPER(ItemValue))) LIKE UPPER(" & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
                         Case Else
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "ID_UF=89 AND RTRIM(LTRIM(ItemValue)) LIKE " & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
@@ -299,7 +299,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.Verweistyp
                     If (Value.Trim = "") Then Return 0
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer, Enums.eDBMS.SqlServerCe
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "ID_UF=87 AND RTRIM(LTRIM(UPPER(ItemValue))) LIKE UPPER(" & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
                         Case Else
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "ID_UF=87 AND RTRIM(LTRIM(ItemValue)) LIKE " & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
@@ -307,7 +307,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.Secundum
                     If (Value.Trim = "") Then Return 0
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer, Enums.eDBMS.SqlServerCe
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_Secundum", "tblArtenSecundum", "RTRIM(LTRIM(UPPER(Secundum))) LIKE UPPER(" & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
                         Case Else
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_Secundum", "tblArtenSecundum", "RTRIM(LTRIM(Secundum)) LIKE " & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
@@ -315,7 +315,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.ArtenTyp
                     If (Value.Trim = "") Then Return 0
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer, Enums.eDBMS.SqlServerCe
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact
                             ' Either the ArtenTyp code or its Beschreibung may match. Any
                             ' further AND condition must keep the OR pair inside parentheses.
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_ArtenTyp", "tblArtenTyp", "RTRIM(LTRIM(UPPER(ArtenTyp))) LIKE UPPER(" & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & ") OR RTRIM(LTRIM(UPPER(Beschreibung))) LIKE UPPER(" & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
@@ -325,7 +325,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.GenauigkeitAnzahl
                     If (Value.Trim = "") Then Return 0
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer, Enums.eDBMS.SqlServerCe
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "ID_UF=64 AND RTRIM(LTRIM(UPPER(ItemValue))) LIKE UPPER(" & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
                         Case Else
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "ID_UF=64 AND RTRIM(LTRIM(ItemValue)) LIKE " & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
@@ -333,7 +333,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.AnzahlTyp
                     If (Value.Trim = "") Then Return 0
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer, Enums.eDBMS.SqlServerCe
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "ID_UF=119 AND RTRIM(LTRIM(UPPER(ItemValue))) LIKE UPPER(" & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
                         Case Else
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "ID_UF=119 AND RTRIM(LTRIM(ItemValue)) LIKE " & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
@@ -341,7 +341,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.GenauigkeitDatum
                     If (Value.Trim = "") Then Return 0
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer, Enums.eDBMS.SqlServerCe
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "ID_UF=65 AND RTRIM(LTRIM(UPPER(ItemValue))) LIKE UPPER(" & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
                         Case Else
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "ID_UF=65 AND RTRIM(LTRIM(ItemValue)) LIKE " & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
@@ -349,7 +349,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.Nachweissicherheit
                     If (Value.Trim = "") Then Return 0
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer, Enums.eDBMS.SqlServerCe
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "ID_UF=67 AND RTRIM(LTRIM(UPPER(ItemValue))) LIKE UPPER(" & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
                         Case Else
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "ID_UF=67 AND RTRIM(LTRIM(ItemValue)) LIKE " & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
@@ -357,7 +357,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.Alter
                     If (Value.Trim = "") Then Return 0
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer, Enums.eDBMS.SqlServerCe
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact
                             ' The text is matched against Altersdefinition, not a column named
                             ' after the type, and the result is ID_Alter.
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_Alter", "tblAlter", "RTRIM(LTRIM(UPPER(Altersdefinition))) LIKE UPPER(" & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
@@ -367,7 +367,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.Qualitaet
                     If (Value.Trim = "") Then Return 0
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer
+                        Case Enums.eDBMS.eSQLServer
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_Qualitaet", "tblQualitaet", "RTRIM(LTRIM(UPPER(Qualitaet))) LIKE UPPER(" & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
                         Case Else
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_Qualitaet", "tblQualitaet", "RTRIM(LTRIM(Qualitaet)) LIKE " & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
@@ -375,7 +375,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.BStatus1
                     If (Value.Trim = "") Then Return 0
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer
+                        Case Enums.eDBMS.eSQLServer
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "ID_UF=79 AND RTRIM(LTRIM(UPPER(ItemValue))) LIKE UPPER(" & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
                         Case Else
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "ID_UF=79 AND RTRIM(LTRIM(ItemValue)) LIKE " & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
@@ -383,7 +383,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.Brutstatus
                     If (Value.Trim = "") Then Return 0
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer, Enums.eDBMS.SqlServerCe
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "ID_UF=80 AND RTRIM(LTRIM(UPPER(ItemValue))) LIKE UPPER(" & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
                         Case Else
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "ID_UF=80 AND RTRIM(LTRIM(ItemValue)) LIKE " & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
@@ -391,7 +391,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.BStatus3
                     If (Value.Trim = "") Then Return 0
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer, Enums.eDBMS.SqlServerCe
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "ID_UF=81 AND RTRIM(LTRIM(UPPER(ItemValue))) LIKE UPPER(" & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
                         Case Else
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "ID_UF=81 AND RTRIM(LTRIM(ItemValue)) LIKE " & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
@@ -399,7 +399,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.BStatus4
                     If (Value.Trim = "") Then Return 0
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer, Enums.eDBMS.SqlServerCe
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "ID_UF=82 AND RTRIM(LTRIM(UPPER(ItemValue))) LIKE UPPER(" & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
                         Case Else
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "ID_UF=82 AND RTRIM(LTRIM(ItemValue)) LIKE " & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
@@ -407,7 +407,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.VerifikationRingnummer
                     If (Value.Trim = "") Then Return 0
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer, Enums.eDBMS.SqlServerCe
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "ID_UF=86 AND RTRIM(LTRIM(UPPER(ItemValue))) LIKE UPPER(" & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
                         Case Else
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "ID_UF=86 AND RTRIM(LTRIM(ItemValue)) LIKE " & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
@@ -415,7 +415,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.SonderkennzeichenArt
                     If (Value.Trim = "") Then Return 0
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer, Enums.eDBMS.SqlServerCe
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "ID_UF=83 AND RTRIM(LTRIM(UPPER(ItemValue))) LIKE UPPER(" & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
                         Case Else
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "ID_UF=83 AND RTRIM(LTRIM(ItemValue)) LIKE " & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
@@ -423,7 +423,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.SonderkennzeichenInhalt
                     If (Value.Trim = "") Then Return 0
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer, Enums.eDBMS.SqlServerCe
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "ID_UF=84 AND RTRIM(LTRIM(UPPER(ItemValue))) LIKE UPPER(" & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
                         Case Else
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "ID_UF=84 AND RTRIM(LTRIM(ItemValue)) LIKE " & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
@@ -431,7 +431,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.Fundstatus
                     If (Value.Trim = "") Then Return 0
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer, Enums.eDBMS.SqlServerCe
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "ID_UF=85 AND RTRIM(LTRIM(UPPER(ItemValue))) LIKE UPPER(" & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
                         Case Else
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "ID_UF=85 AND RTRIM(LTRIM(ItemValue)) LIKE " & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
@@ -439,7 +439,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.Anrede
                     If (Value.Trim = "") Then Return 0
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer, Enums.eDBMS.SqlServerCe
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "ID_UF=92 AND RTRIM(LTRIM(UPPER(ItemValue))) LIKE UPPER(" & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
                         Case Else
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "ID_UF=92 AND RTRIM(LTRIM(ItemValue)) LIKE " & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
@@ -447,7 +447,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.Fundursache
                     If (Value.Trim = "") Then Return 0
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer, Enums.eDBMS.SqlServerCe
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "ID_UF=72 AND RTRIM(LTRIM(UPPER(ItemValue))) LIKE UPPER(" & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
                         Case Else
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "ID_UF=72 AND RTRIM(LTRIM(ItemValue)) LIKE " & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
@@ -455,7 +455,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.Fundzustand
                     If (Value.Trim = "") Then Return 0
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer, Enums.eDBMS.SqlServerCe
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "ID_UF=73 AND RTRIM(LTRIM(UPPER(ItemValue))) LIKE UPPER(" & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
                         Case Else
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "ID_UF=73 AND RTRIM(LTRIM(ItemValue)) LIKE " & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
@@ -463,7 +463,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.Verwendung
                     If (Value.Trim = "") Then Return 0
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer, Enums.eDBMS.SqlServerCe
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_Verwendung", "tblVerwendung", "RTRIM(LTRIM(UPPER(Verwendung))) LIKE UPPER(" & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
                         Case Else
                             ID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_Verwendung", "tblVerwendung", "RTRIM(LTRIM(Verwendung)) LIKE " & FormatValue(Value.Trim, True, False, "", Application.Database.DBMS, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "0").ToString
@@ -471,7 +471,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.Herausgabe
                     If (Value.Trim = "") Then Return 0
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SqlServer, Enums.eDBMS.SqlServerCe
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServerCompact
                             ' Herausgabe searches tblHerausgabegenauigkeit and returns
                             ' ID_Herausgabegenauigkeit; the table and column names differ from
                             ' the type name.

@@ -32,12 +32,12 @@ Public Class clsMonitoringDaten
 
     Public Property GUID_Daten() As String
         Get
-            Return clsGlobalFunctions.FormatGUID_Std(_GUID_Daten)
+            Return Standard.Components.clsGlobalFunctions.FormatGUID_Std(_GUID_Daten)
         End Get
         Set(value As String)
             ' The comparison goes through GUID_Equal, so the same GUID in another format does not
             ' clear the cache.
-            If clsGlobalFunctions.GUID_Equal(_GUID_Daten, value) = True Then
+            If Standard.Components.clsGlobalFunctions.GUID_Equal(_GUID_Daten, value) = True Then
                 Exit Property
             End If
             _GUID_Daten = value
@@ -149,8 +149,8 @@ Public Class clsMonitoringDaten
             Case clsEnums.eAddInType.Excavation, clsEnums.eAddInType.Task
 
             Case Else
-                If clsGlobalFunctions.GUID_Empty(GUID_Daten) = False Then
-                    iID_AddIn = clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_AddIn", "tblDaten", "GUID_Daten=" & clsGlobalFunctions.FormatGUID(GUID_Daten, _App.Database.OLEDBConnection, ",", True), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0)
+                If Standard.Components.clsGlobalFunctions.GUID_Empty(GUID_Daten) = False Then
+                    iID_AddIn = Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_AddIn", "tblDaten", "GUID_Daten=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Daten, _App.Database.OLEDBConnection, ",", True), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0)
                     If iID_AddIn > 0 Then
                         ' The field is assigned directly instead of through the property, so Reset
                         ' is not triggered during the fill.
@@ -178,7 +178,7 @@ Public Class clsMonitoringDaten
         ' type appears even when nothing is stored for it, with NULL data columns. Moving it to
         ' WHERE would hide all unfilled parameters.
         strSQL.Append("LEFT OUTER JOIN tblMonitoringDaten ON tblMonitoringParameter.ID_Parameter = tblMonitoringDaten.ID_Parameter AND ")
-        strSQL.Append("tblMonitoringDaten.GUID_Daten=" & clsGlobalFunctions.FormatGUID(GUID_Daten, _App.Database.OLEDBConnection, ",", True) & " ")
+        strSQL.Append("tblMonitoringDaten.GUID_Daten=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Daten, _App.Database.OLEDBConnection, ",", True) & " ")
         strSQL.Append("WHERE tblMonitoringParameter.ID_MonitoringTyp=" & CStr(ID_MonitoringTyp) & " ")
         strSQL.Append("ORDER BY ID_Sort")
 
@@ -189,8 +189,8 @@ Public Class clsMonitoringDaten
         ' GUID_MonitoringDaten is set. Deprecated parameters with no stored value are dropped from
         ' the input table.
         For iRow As Integer = _DataTable.Rows.Count - 1 To 0 Step -1
-            If CBool(clsGlobalFunctions.NZ(_DataTable.Rows(iRow).Item("Flag_Deprecated"), 0)) = True Then
-                If clsGlobalFunctions.GUID_Empty(clsGlobalFunctions.NZ(_DataTable.Rows(iRow).Item("GUID_MonitoringDaten"), "").ToString) = True Then
+            If CBool(Standard.Components.clsGlobalFunctions.NZ(_DataTable.Rows(iRow).Item("Flag_Deprecated"), 0)) = True Then
+                If Standard.Components.clsGlobalFunctions.GUID_Empty(Standard.Components.clsGlobalFunctions.NZ(_DataTable.Rows(iRow).Item("GUID_MonitoringDaten"), "").ToString) = True Then
                     _DataTable.Rows.RemoveAt(iRow)
                 End If
             End If
@@ -205,24 +205,24 @@ Public Class clsMonitoringDaten
             ' The unit is appended in brackets, and the deprecated suffix after it. Example:
             ' "Depth" with Einheit "cm" becomes "Depth (cm) (veraltet)". StoreDataTable never
             ' writes the Parameter column back.
-            If clsGlobalFunctions.NZ(objROW("Einheit"), "").ToString.Trim <> "" Then
-                objROW("Parameter") = clsGlobalFunctions.NZ(objROW("Parameter"), "").ToString.Trim & " (" & clsGlobalFunctions.NZ(objROW("Einheit"), "").ToString.Trim & ")"
+            If Standard.Components.clsGlobalFunctions.NZ(objROW("Einheit"), "").ToString.Trim <> "" Then
+                objROW("Parameter") = Standard.Components.clsGlobalFunctions.NZ(objROW("Parameter"), "").ToString.Trim & " (" & Standard.Components.clsGlobalFunctions.NZ(objROW("Einheit"), "").ToString.Trim & ")"
             End If
 
-            If CBool(clsGlobalFunctions.NZ(objROW("Flag_Deprecated"), 0)) = True Then
-                objROW("Parameter") = clsGlobalFunctions.NZ(objROW("Parameter"), "").ToString.Trim & " (veraltet)"
+            If CBool(Standard.Components.clsGlobalFunctions.NZ(objROW("Flag_Deprecated"), 0)) = True Then
+                objROW("Parameter") = Standard.Components.clsGlobalFunctions.NZ(objROW("Parameter"), "").ToString.Trim & " (veraltet)"
             End If
 
-            Select Case CType(clsGlobalFunctions.NZ(objROW("ID_Datentyp"), 0), clsEnums.eMonitoringDataType)
+            Select Case CType(Standard.Components.clsGlobalFunctions.NZ(objROW("ID_Datentyp"), 0), clsEnums.eMonitoringDataType)
                 Case clsEnums.eMonitoringDataType.Auswahlliste_Mehrfach, clsEnums.eMonitoringDataType.Auswahlliste_Mehrfach_Bemerkung_Zahl, clsEnums.eMonitoringDataType.Linked_Table_Checkbox, clsEnums.eMonitoringDataType.Extended_Plot_Riparian_Strip
                     ' For multi-select types, the first row of a parameter in ID_Sort order gets
                     ' CanAdd=1. Each further row of the same parameter gets CanDelete=1. Example:
                     ' three stored values for one parameter give add, delete, delete.
-                    If liUsedParameters.Contains(CType(clsGlobalFunctions.NZ(objROW("ID_Parameter"), 0), Integer)) = True Then
+                    If liUsedParameters.Contains(CType(Standard.Components.clsGlobalFunctions.NZ(objROW("ID_Parameter"), 0), Integer)) = True Then
                         objROW("CanAdd") = 0
                         objROW("CanDelete") = 1
                     Else
-                        liUsedParameters.Add(CType(clsGlobalFunctions.NZ(objROW("ID_Parameter"), 0), Integer))
+                        liUsedParameters.Add(CType(Standard.Components.clsGlobalFunctions.NZ(objROW("ID_Parameter"), 0), Integer))
                         objROW("CanAdd") = 1
                         objROW("CanDelete") = 0
                     End If
@@ -231,23 +231,23 @@ Public Class clsMonitoringDaten
                     objROW("CanDelete") = 0
             End Select
 
-            Select Case CType(clsGlobalFunctions.NZ(objROW("ID_Datentyp"), 0), clsEnums.eMonitoringDataType)
+            Select Case CType(Standard.Components.clsGlobalFunctions.NZ(objROW("ID_Datentyp"), 0), clsEnums.eMonitoringDataType)
                 Case clsEnums.eMonitoringDataType.Auswahlliste_Mehrfach, clsEnums.eMonitoringDataType.Auswahlliste_Einfach, clsEnums.eMonitoringDataType.Auswahlliste_Mehrfach_Bemerkung_Zahl, clsEnums.eMonitoringDataType.Auswahlliste_Einfach_Bemerkung_Zahl
                     ' Selection lists and yes/no types show ID_Referenz as text, with NULL shown
                     ' as "0". The input columns this type does not use get "----".
-                    objROW("Eingabe_1") = clsGlobalFunctions.NZ(objROW("ID_Referenz"), 0).ToString
-                    objROW("Eingabe_2") = clsGlobalFunctions.NZ(objROW("Wert"), "").ToString
+                    objROW("Eingabe_1") = Standard.Components.clsGlobalFunctions.NZ(objROW("ID_Referenz"), 0).ToString
+                    objROW("Eingabe_2") = Standard.Components.clsGlobalFunctions.NZ(objROW("Wert"), "").ToString
                     objROW("Eingabe_3") = "----"
                     objROW("Eingabe_4") = "----"
                     objROW("Eingabe_5") = "----"
                 Case clsEnums.eMonitoringDataType.JaNein, clsEnums.eMonitoringDataType.JaNein_Bemerkung_Zahl
-                    objROW("Eingabe_1") = clsGlobalFunctions.NZ(objROW("ID_Referenz"), 0).ToString
-                    objROW("Eingabe_2") = clsGlobalFunctions.NZ(objROW("Wert"), "").ToString
+                    objROW("Eingabe_1") = Standard.Components.clsGlobalFunctions.NZ(objROW("ID_Referenz"), 0).ToString
+                    objROW("Eingabe_2") = Standard.Components.clsGlobalFunctions.NZ(objROW("Wert"), "").ToString
                     objROW("Eingabe_3") = "----"
                     objROW("Eingabe_4") = "----"
                     objROW("Eingabe_5") = "----"
                 Case clsEnums.eMonitoringDataType.Text
-                    objROW("Eingabe_1") = clsGlobalFunctions.NZ(objROW("Wert"), "").ToString
+                    objROW("Eingabe_1") = Standard.Components.clsGlobalFunctions.NZ(objROW("Wert"), "").ToString
                     objROW("Eingabe_2") = "----"
                     objROW("Eingabe_3") = "----"
                     objROW("Eingabe_4") = "----"
@@ -257,33 +257,33 @@ Public Class clsMonitoringDaten
                     ' number parsed from Wert. Only a positive result is shown, so 0 or a negative
                     ' value leaves Eingabe_1 empty. Example: Wert_Long 7 shows 7 whatever Wert
                     ' holds.
-                    iWert_Long = clsGlobalFunctions.NZ(objROW("Wert_Long"), 0)
-                    If iWert_Long = 0 And clsGlobalFunctions.NZ(objROW("Wert"), "").ToString.Trim <> "" Then
-                        iWert_Long = clsGlobalFunctions.NumberFromString(clsGlobalFunctions.NZ(objROW("Wert"), "").ToString.Trim)
+                    iWert_Long = Standard.Components.clsGlobalFunctions.NZ(objROW("Wert_Long"), 0)
+                    If iWert_Long = 0 And Standard.Components.clsGlobalFunctions.NZ(objROW("Wert"), "").ToString.Trim <> "" Then
+                        iWert_Long = Standard.Components.clsGlobalFunctions.NumberFromString(Standard.Components.clsGlobalFunctions.NZ(objROW("Wert"), "").ToString.Trim)
                     End If
                     If iWert_Long > 0 Then
                         objROW("Eingabe_1") = iWert_Long
                     Else
                         objROW("Eingabe_1") = ""
                     End If
-                    objROW("Eingabe_2") = clsGlobalFunctions.NZ(objROW("Wert"), "").ToString
+                    objROW("Eingabe_2") = Standard.Components.clsGlobalFunctions.NZ(objROW("Wert"), "").ToString
                     objROW("Eingabe_3") = "----"
                     objROW("Eingabe_4") = "----"
                     objROW("Eingabe_5") = "----"
 
                 Case clsEnums.eMonitoringDataType.Extended_Wolf_GangArt
-                    objROW("Eingabe_1") = clsGlobalFunctions.NZ(objROW("Data_1"), 0).ToString
-                    objROW("Eingabe_2") = clsGlobalFunctions.NZ(objROW("Data_2"), 0).ToString
-                    objROW("Eingabe_3") = clsGlobalFunctions.NZ(objROW("Data_3"), 0).ToString
-                    objROW("Eingabe_4") = clsGlobalFunctions.NZ(objROW("Data_4"), 0).ToString
+                    objROW("Eingabe_1") = Standard.Components.clsGlobalFunctions.NZ(objROW("Data_1"), 0).ToString
+                    objROW("Eingabe_2") = Standard.Components.clsGlobalFunctions.NZ(objROW("Data_2"), 0).ToString
+                    objROW("Eingabe_3") = Standard.Components.clsGlobalFunctions.NZ(objROW("Data_3"), 0).ToString
+                    objROW("Eingabe_4") = Standard.Components.clsGlobalFunctions.NZ(objROW("Data_4"), 0).ToString
                     objROW("Eingabe_5") = "----"
 
                 Case clsEnums.eMonitoringDataType.Extended_Fischotter_Losung
-                    objROW("Eingabe_1") = clsGlobalFunctions.NZ(objROW("ID_Data_1"), 0).ToString
-                    objROW("Eingabe_2") = clsGlobalFunctions.NZ(objROW("ID_Data_2"), 0).ToString
-                    objROW("Eingabe_3") = clsGlobalFunctions.NZ(objROW("ID_Data_3"), 0).ToString
-                    objROW("Eingabe_4") = clsGlobalFunctions.NZ(objROW("ID_Data_4"), 0).ToString
-                    objROW("Eingabe_5") = clsGlobalFunctions.NZ(objROW("ID_Data_5"), 0).ToString
+                    objROW("Eingabe_1") = Standard.Components.clsGlobalFunctions.NZ(objROW("ID_Data_1"), 0).ToString
+                    objROW("Eingabe_2") = Standard.Components.clsGlobalFunctions.NZ(objROW("ID_Data_2"), 0).ToString
+                    objROW("Eingabe_3") = Standard.Components.clsGlobalFunctions.NZ(objROW("ID_Data_3"), 0).ToString
+                    objROW("Eingabe_4") = Standard.Components.clsGlobalFunctions.NZ(objROW("ID_Data_4"), 0).ToString
+                    objROW("Eingabe_5") = Standard.Components.clsGlobalFunctions.NZ(objROW("ID_Data_5"), 0).ToString
 
             End Select
 
@@ -298,14 +298,14 @@ Public Class clsMonitoringDaten
 
         ' Both loops run backwards so RemoveAt keeps the remaining indexes valid.
         For iTMP = _DataTable.Rows.Count - 1 To 0 Step -1
-            iTmpDataType = clsGlobalFunctions.NZ(_DataTable.Rows(iTMP).Item("ID_Datentyp"), 0)
+            iTmpDataType = Standard.Components.clsGlobalFunctions.NZ(_DataTable.Rows(iTMP).Item("ID_Datentyp"), 0)
             If iTmpDataType = clsEnums.eMonitoringDataType.Extended_Plot_Riparian_Strip Then
                 _DataTable.Rows.RemoveAt(iTMP)
             End If
         Next iTMP
 
         For iTMP = _DataTableExtended.Rows.Count - 1 To 0 Step -1
-            iTmpDataType = clsGlobalFunctions.NZ(_DataTableExtended.Rows(iTMP).Item("ID_Datentyp"), 0)
+            iTmpDataType = Standard.Components.clsGlobalFunctions.NZ(_DataTableExtended.Rows(iTMP).Item("ID_Datentyp"), 0)
             If iTmpDataType <> clsEnums.eMonitoringDataType.Extended_Plot_Riparian_Strip Then
                 _DataTableExtended.Rows.RemoveAt(iTMP)
             End If
@@ -339,33 +339,33 @@ Public Class clsMonitoringDaten
 
         ' One timestamp serves the whole call, so all rows stored together carry the same
         ' Date_Create, Date_Insert and Date_Changed.
-        strDate = clsGlobalFunctions.FormatDate(Now, _App.Database.OLEDBConnection, True)
+        strDate = Standard.Components.clsGlobalFunctions.FormatDate(Now, _App.Database.OLEDBConnection, True)
 
         For Each objROW As DataRow In oTable.Rows
-            strGUID_MonitoringDaten = clsGlobalFunctions.NZ(objROW("GUID_MonitoringDaten"), "").ToString
-            iID_Parameter = CType(clsGlobalFunctions.NZ(objROW("ID_Parameter"), 0), Integer)
-            iID_Referenz = CType(clsGlobalFunctions.NZ(objROW("ID_Referenz"), 0), Integer)
-            strWert = CType(clsGlobalFunctions.NZ(objROW("Wert"), ""), String)
-            iWert_Long = CType(clsGlobalFunctions.NZ(objROW("Wert_Long"), 0), Integer)
-            strData_1 = CType(clsGlobalFunctions.NZ(objROW("Data_1"), ""), String)
-            strData_2 = CType(clsGlobalFunctions.NZ(objROW("Data_2"), ""), String)
-            strData_3 = CType(clsGlobalFunctions.NZ(objROW("Data_3"), ""), String)
-            strData_4 = CType(clsGlobalFunctions.NZ(objROW("Data_4"), ""), String)
+            strGUID_MonitoringDaten = Standard.Components.clsGlobalFunctions.NZ(objROW("GUID_MonitoringDaten"), "").ToString
+            iID_Parameter = CType(Standard.Components.clsGlobalFunctions.NZ(objROW("ID_Parameter"), 0), Integer)
+            iID_Referenz = CType(Standard.Components.clsGlobalFunctions.NZ(objROW("ID_Referenz"), 0), Integer)
+            strWert = CType(Standard.Components.clsGlobalFunctions.NZ(objROW("Wert"), ""), String)
+            iWert_Long = CType(Standard.Components.clsGlobalFunctions.NZ(objROW("Wert_Long"), 0), Integer)
+            strData_1 = CType(Standard.Components.clsGlobalFunctions.NZ(objROW("Data_1"), ""), String)
+            strData_2 = CType(Standard.Components.clsGlobalFunctions.NZ(objROW("Data_2"), ""), String)
+            strData_3 = CType(Standard.Components.clsGlobalFunctions.NZ(objROW("Data_3"), ""), String)
+            strData_4 = CType(Standard.Components.clsGlobalFunctions.NZ(objROW("Data_4"), ""), String)
 
-            If clsGlobalFunctions.IsNumber(clsGlobalFunctions.NZ(objROW("ID_Data_1"), 0)) = True Then
-                iID_Data_1 = CType(clsGlobalFunctions.NZ(objROW("ID_Data_1"), 0), Integer)
+            If Standard.Components.clsGlobalFunctions.IsNumber(Standard.Components.clsGlobalFunctions.NZ(objROW("ID_Data_1"), 0)) = True Then
+                iID_Data_1 = CType(Standard.Components.clsGlobalFunctions.NZ(objROW("ID_Data_1"), 0), Integer)
             End If
-            If clsGlobalFunctions.IsNumber(clsGlobalFunctions.NZ(objROW("ID_Data_2"), 0)) = True Then
-                iID_Data_2 = CType(clsGlobalFunctions.NZ(objROW("ID_Data_2"), 0), Integer)
+            If Standard.Components.clsGlobalFunctions.IsNumber(Standard.Components.clsGlobalFunctions.NZ(objROW("ID_Data_2"), 0)) = True Then
+                iID_Data_2 = CType(Standard.Components.clsGlobalFunctions.NZ(objROW("ID_Data_2"), 0), Integer)
             End If
-            If clsGlobalFunctions.IsNumber(clsGlobalFunctions.NZ(objROW("ID_Data_3"), 0)) = True Then
-                iID_Data_3 = CType(clsGlobalFunctions.NZ(objROW("ID_Data_3"), 0), Integer)
+            If Standard.Components.clsGlobalFunctions.IsNumber(Standard.Components.clsGlobalFunctions.NZ(objROW("ID_Data_3"), 0)) = True Then
+                iID_Data_3 = CType(Standard.Components.clsGlobalFunctions.NZ(objROW("ID_Data_3"), 0), Integer)
             End If
-            If clsGlobalFunctions.IsNumber(clsGlobalFunctions.NZ(objROW("ID_Data_4"), 0)) = True Then
-                iID_Data_4 = CType(clsGlobalFunctions.NZ(objROW("ID_Data_4"), 0), Integer)
+            If Standard.Components.clsGlobalFunctions.IsNumber(Standard.Components.clsGlobalFunctions.NZ(objROW("ID_Data_4"), 0)) = True Then
+                iID_Data_4 = CType(Standard.Components.clsGlobalFunctions.NZ(objROW("ID_Data_4"), 0), Integer)
             End If
-            If clsGlobalFunctions.IsNumber(clsGlobalFunctions.NZ(objROW("ID_Data_5"), 0)) = True Then
-                iID_Data_5 = CType(clsGlobalFunctions.NZ(objROW("ID_Data_5"), 0), Integer)
+            If Standard.Components.clsGlobalFunctions.IsNumber(Standard.Components.clsGlobalFunctions.NZ(objROW("ID_Data_5"), 0)) = True Then
+                iID_Data_5 = CType(Standard.Components.clsGlobalFunctions.NZ(objROW("ID_Data_5"), 0), Integer)
             End If
 
 
@@ -373,7 +373,7 @@ Public Class clsMonitoringDaten
 
             ' Rows without GUID_MonitoringDaten are new and get an INSERT. Rows with one are
             ' updated through that GUID.
-            If clsGlobalFunctions.GUID_Empty(strGUID_MonitoringDaten) = True Then
+            If Standard.Components.clsGlobalFunctions.GUID_Empty(strGUID_MonitoringDaten) = True Then
                 'Item wurde neu angefügt
                 'NULL Daten sind hinsichtlich Stored nicht zu berücksichtigen und wenn überhaupt kein Inhalt existiert, kein Neue-Datensatz anlegen
 
@@ -415,7 +415,7 @@ Public Class clsMonitoringDaten
                 ' locally. Example: a maximum of 40 gives 41 and 42 for two new rows, in table
                 ' order.
                 If iMaxID < 0 Then
-                    iMaxID = CType(clsGlobalFunctions.NZ(_App.NetObjects.Access.DMax(_App.Database.OLEDBConnection, "ID_MonitoringDaten", "tblMonitoringDaten", "", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0), Integer)
+                    iMaxID = CType(Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DMax(_App.Database.OLEDBConnection, "ID_MonitoringDaten", "tblMonitoringDaten", "", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0), Integer)
                 End If
                 iMaxID = iMaxID + 1
 
@@ -424,19 +424,19 @@ Public Class clsMonitoringDaten
                 ' A new record gets a fresh GUID. GUID_Daten here is the method parameter, which
                 ' shadows the property. ID_MonitoringTyp comes from the property, and Flag_Service
                 ' is written as 0.
-                strSQL.Append(CStr(iMaxID) & "," & clsGlobalFunctions.FormatGUID(System.Guid.NewGuid.ToString, _App.Database.OLEDBConnection, ",", True) & "," & clsGlobalFunctions.FormatGUID(GUID_Daten, _App.Database.OLEDBConnection, ",", True) & ",")
-                strSQL.Append(CStr(ID_MonitoringTyp) & "," & CStr(iID_Parameter) & "," & CStr(iID_Referenz) & "," & clsGlobalFunctions.FormatValue(strWert, True, True, "", _App.Database.DBMS, False, False, False) & "," & clsGlobalFunctions.FormatValue(iWert_Long, False, True, "0", _App.Database.DBMS, False, False, False) & "," & clsGlobalFunctions.FormatValue(strData_1, True, True, "", _App.Database.DBMS, False, False, False) & ",")
-                strSQL.Append(clsGlobalFunctions.FormatValue(strData_2, True, True, "", _App.Database.DBMS, False, False, False) & "," & clsGlobalFunctions.FormatValue(strData_3, True, True, "", _App.Database.DBMS, False, False, False) & "," & clsGlobalFunctions.FormatValue(strData_4, True, True, "", _App.Database.DBMS, False, False, False) & "," & clsGlobalFunctions.FormatValue(iID_Data_1, False, True, "0", _App.Database.DBMS, False, False, False) & "," & clsGlobalFunctions.FormatValue(iID_Data_2, False, True, "0", _App.Database.DBMS, False, False, False) & ",")
-                strSQL.Append(clsGlobalFunctions.FormatValue(iID_Data_3, False, True, "0", _App.Database.DBMS, False, False, False) & "," & clsGlobalFunctions.FormatValue(iID_Data_4, False, True, "0", _App.Database.DBMS, False, False, False) & "," & clsGlobalFunctions.FormatValue(iID_Data_5, False, True, "0", _App.Database.DBMS, False, False, False) & ",0," & strDate & "," & strDate & "," & strDate & ")")
+                strSQL.Append(CStr(iMaxID) & "," & Standard.Components.clsGlobalFunctions.FormatGUID(System.Guid.NewGuid.ToString, _App.Database.OLEDBConnection, ",", True) & "," & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Daten, _App.Database.OLEDBConnection, ",", True) & ",")
+                strSQL.Append(CStr(ID_MonitoringTyp) & "," & CStr(iID_Parameter) & "," & CStr(iID_Referenz) & "," & Standard.Components.clsGlobalFunctions.FormatValue(strWert, True, True, "", _App.Database.DBMS, False, False, False) & "," & Standard.Components.clsGlobalFunctions.FormatValue(iWert_Long, False, True, "0", _App.Database.DBMS, False, False, False) & "," & Standard.Components.clsGlobalFunctions.FormatValue(strData_1, True, True, "", _App.Database.DBMS, False, False, False) & ",")
+                strSQL.Append(Standard.Components.clsGlobalFunctions.FormatValue(strData_2, True, True, "", _App.Database.DBMS, False, False, False) & "," & Standard.Components.clsGlobalFunctions.FormatValue(strData_3, True, True, "", _App.Database.DBMS, False, False, False) & "," & Standard.Components.clsGlobalFunctions.FormatValue(strData_4, True, True, "", _App.Database.DBMS, False, False, False) & "," & Standard.Components.clsGlobalFunctions.FormatValue(iID_Data_1, False, True, "0", _App.Database.DBMS, False, False, False) & "," & Standard.Components.clsGlobalFunctions.FormatValue(iID_Data_2, False, True, "0", _App.Database.DBMS, False, False, False) & ",")
+                strSQL.Append(Standard.Components.clsGlobalFunctions.FormatValue(iID_Data_3, False, True, "0", _App.Database.DBMS, False, False, False) & "," & Standard.Components.clsGlobalFunctions.FormatValue(iID_Data_4, False, True, "0", _App.Database.DBMS, False, False, False) & "," & Standard.Components.clsGlobalFunctions.FormatValue(iID_Data_5, False, True, "0", _App.Database.DBMS, False, False, False) & ",0," & strDate & "," & strDate & "," & strDate & ")")
             Else
                 'Item wurde bereits erzeugt
 
                 strSQL.Append("UPDATE tblMonitoringDaten SET ")
                 ' The update rewrites every value column, so the row must carry all of its fields.
                 ' ID_Parameter, GUID_Daten and the create and insert dates stay unchanged.
-                strSQL.Append("ID_Referenz=" & CStr(iID_Referenz) & ",Wert=" & clsGlobalFunctions.FormatValue(strWert, True, True, "", _App.Database.DBMS, False, False, False) & ",Wert_Long=" & clsGlobalFunctions.FormatValue(iWert_Long, False, True, "0", _App.Database.DBMS, False, False, False) & ",Data_1=" & clsGlobalFunctions.FormatValue(strData_1, True, True, "", _App.Database.DBMS, False, False, False) & ", Data_2=" & clsGlobalFunctions.FormatValue(strData_2, True, True, "", _App.Database.DBMS, False, False, False) & ", ")
-                strSQL.Append("Data_3=" & clsGlobalFunctions.FormatValue(strData_3, True, True, "", _App.Database.DBMS, False, False, False) & ",Data_4=" & clsGlobalFunctions.FormatValue(strData_4, True, True, "", _App.Database.DBMS, False, False, False) & ",ID_Data_1=" & clsGlobalFunctions.FormatValue(iID_Data_1, False, True, "0", _App.Database.DBMS, False, False, False) & ",ID_Data_2=" & clsGlobalFunctions.FormatValue(iID_Data_2, False, True, "0", _App.Database.DBMS, False, False, False) & ",ID_Data_3=" & clsGlobalFunctions.FormatValue(iID_Data_3, False, True, "0", _App.Database.DBMS, False, False, False) & ",ID_Data_4=" & clsGlobalFunctions.FormatValue(iID_Data_4, False, True, "0", _App.Database.DBMS, False, False, False) & ",ID_Data_5=" & clsGlobalFunctions.FormatValue(iID_Data_5, False, True, "0", _App.Database.DBMS, False, False, False) & ",Date_Changed=" & strDate & " ")
-                strSQL.Append("WHERE GUID_MonitoringDaten=" & clsGlobalFunctions.FormatGUID(strGUID_MonitoringDaten, _App.Database.OLEDBConnection, ",", True))
+                strSQL.Append("ID_Referenz=" & CStr(iID_Referenz) & ",Wert=" & Standard.Components.clsGlobalFunctions.FormatValue(strWert, True, True, "", _App.Database.DBMS, False, False, False) & ",Wert_Long=" & Standard.Components.clsGlobalFunctions.FormatValue(iWert_Long, False, True, "0", _App.Database.DBMS, False, False, False) & ",Data_1=" & Standard.Components.clsGlobalFunctions.FormatValue(strData_1, True, True, "", _App.Database.DBMS, False, False, False) & ", Data_2=" & Standard.Components.clsGlobalFunctions.FormatValue(strData_2, True, True, "", _App.Database.DBMS, False, False, False) & ", ")
+                strSQL.Append("Data_3=" & Standard.Components.clsGlobalFunctions.FormatValue(strData_3, True, True, "", _App.Database.DBMS, False, False, False) & ",Data_4=" & Standard.Components.clsGlobalFunctions.FormatValue(strData_4, True, True, "", _App.Database.DBMS, False, False, False) & ",ID_Data_1=" & Standard.Components.clsGlobalFunctions.FormatValue(iID_Data_1, False, True, "0", _App.Database.DBMS, False, False, False) & ",ID_Data_2=" & Standard.Components.clsGlobalFunctions.FormatValue(iID_Data_2, False, True, "0", _App.Database.DBMS, False, False, False) & ",ID_Data_3=" & Standard.Components.clsGlobalFunctions.FormatValue(iID_Data_3, False, True, "0", _App.Database.DBMS, False, False, False) & ",ID_Data_4=" & Standard.Components.clsGlobalFunctions.FormatValue(iID_Data_4, False, True, "0", _App.Database.DBMS, False, False, False) & ",ID_Data_5=" & Standard.Components.clsGlobalFunctions.FormatValue(iID_Data_5, False, True, "0", _App.Database.DBMS, False, False, False) & ",Date_Changed=" & strDate & " ")
+                strSQL.Append("WHERE GUID_MonitoringDaten=" & Standard.Components.clsGlobalFunctions.FormatGUID(strGUID_MonitoringDaten, _App.Database.OLEDBConnection, ",", True))
 
             End If
 
@@ -456,8 +456,8 @@ Public Class clsMonitoringDaten
     Public Sub DeleteItem(ByVal GUID_MonitoringDaten As String)
         ' The record is deleted by its GUID first. The GUID is then passed to
         ' InsertToDeletedRecords in standard format.
-        _App.Database.Execute("DELETE FROM tblMonitoringDaten WHERE GUID_MonitoringDaten=" & clsGlobalFunctions.FormatGUID(GUID_MonitoringDaten, _App.Database.OLEDBConnection, ",", True))
-        clsGlobalFunctions.InsertToDeletedRecords(_App, clsGlobalFunctions.FormatGUID_Std(GUID_MonitoringDaten), 0)
+        _App.Database.Execute("DELETE FROM tblMonitoringDaten WHERE GUID_MonitoringDaten=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_MonitoringDaten, _App.Database.OLEDBConnection, ",", True))
+        clsGlobalFunctions.InsertToDeletedRecords(_App, Standard.Components.clsGlobalFunctions.FormatGUID_Std(GUID_MonitoringDaten), 0)
     End Sub
 
 #End Region

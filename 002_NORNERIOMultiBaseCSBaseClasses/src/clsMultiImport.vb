@@ -142,25 +142,25 @@ Public Class clsMultiImport
             ' This reads Application.Database, so Application must be set before the getter
             ' runs. Every DBMS other than SqlCe returns the stored value.
             Select Case Application.Database.DBMS
-                Case eDBMS.DBAccess
+                Case eDBMS.eAccess
                     Debug.Print("")
                 Case eDBMS.DBFirebird
                     Debug.Print("")
 
-                Case eDBMS.DBMariaDB
+                Case eDBMS.eMySQL
                     Debug.Print("")
 
-                Case eDBMS.DBMySQL
+                Case eDBMS.eMySQL
                     Debug.Print("")
 
-                Case eDBMS.DBOracleOLEDB, eDBMS.DBOracleODP
+                Case eDBMS.eOracle, eDBMS.eOracle
 
-                Case eDBMS.DBPostgreSQL
-                Case eDBMS.DBSqlCe
+                Case eDBMS.ePostGreSQL
+                Case eDBMS.eSQLServerCompact
                     ' SQL Server Compact gets one row per statement, whatever value is stored.
                     ' With a limit of 1, every Add flushes at once.
                     Return 1
-                Case eDBMS.DBSqlServer
+                Case eDBMS.eSQLServer
 
             End Select
 
@@ -485,29 +485,29 @@ Public Class clsMultiImport
                   NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(oAufnahme.GUID_User, Me.Application.Database.OLEDBConnection, ",", True) & "," &
                   NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(oAufnahme.GUID_Import, Me.Application.Database.OLEDBConnection, ",", True) & "," &
                   NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(oAufnahme.GUID_Datenbankherkunft, Me.Application.Database.OLEDBConnection, ",", True) & "," &
-                  NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.RefID, False, True, "0", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," &
-                  NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.ReferenzNr, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & ",")
-        sb.Append(Datum & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.Boden.Trim, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," & oAufnahme.Gesamtdeckung & "," & oAufnahme.Hangneigung & "," & oAufnahme.Lage & ",")
-        sb.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.Bemerkung.Trim, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & ",")
+                  NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.RefID, False, True, "0", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," &
+                  NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.ReferenzNr, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & ",")
+        sb.Append(Datum & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.Boden.Trim, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," & oAufnahme.Gesamtdeckung & "," & oAufnahme.Hangneigung & "," & oAufnahme.Lage & ",")
+        sb.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.Bemerkung.Trim, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & ",")
         sb.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatBoolean(oAufnahme.Flag_B1, Me.Application.Database.OLEDBConnection) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatBoolean(oAufnahme.Flag_B2, Me.Application.Database.OLEDBConnection) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatBoolean(oAufnahme.Flag_B3, Me.Application.Database.OLEDBConnection) & ",")
         sb.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatBoolean(oAufnahme.Flag_S1, Me.Application.Database.OLEDBConnection) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatBoolean(oAufnahme.Flag_S2, Me.Application.Database.OLEDBConnection) & ",")
         sb.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatBoolean(oAufnahme.Flag_K1, Me.Application.Database.OLEDBConnection) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatBoolean(oAufnahme.Flag_K2, Me.Application.Database.OLEDBConnection) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatBoolean(oAufnahme.Flag_M1, Me.Application.Database.OLEDBConnection) & ",")
-        sb.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.Deckung_B1, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.Deckung_B2, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.Deckung_B3, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & ",")
-        sb.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.Deckung_S1, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.Deckung_S2, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & ",")
-        sb.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.Deckung_K1, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.Deckung_K2, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.Deckung_M1, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & ",")
-        sb.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.Hoehe_B1, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.Hoehe_B2, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.Hoehe_B3, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & ",")
-        sb.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.Hoehe_S1, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.Hoehe_S2, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & ",")
-        sb.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.Hoehe_K1, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.Hoehe_K2, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.Hoehe_M1, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & ",")
+        sb.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.Deckung_B1, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.Deckung_B2, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.Deckung_B3, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & ",")
+        sb.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.Deckung_S1, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.Deckung_S2, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & ",")
+        sb.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.Deckung_K1, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.Deckung_K2, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.Deckung_M1, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & ",")
+        sb.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.Hoehe_B1, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.Hoehe_B2, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.Hoehe_B3, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & ",")
+        sb.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.Hoehe_S1, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.Hoehe_S2, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & ",")
+        sb.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.Hoehe_K1, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.Hoehe_K2, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.Hoehe_M1, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & ",")
         ' Flag_Service comes first, then one SysDate each for Date_Create, Date_Insert and
         ' Date_Changed, all taken from the same single value.
-        sb.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatBoolean(oAufnahme.Flag_Service, Me.Application.Database.OLEDBConnection) & "," & SysDate & "," & SysDate & "," & SysDate & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.WeitereBeobachter.Trim, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & ",")
-        sb.Append(Datum_Genehmigung & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.Aktenzeichen.Trim, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & ",")
+        sb.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatBoolean(oAufnahme.Flag_Service, Me.Application.Database.OLEDBConnection) & "," & SysDate & "," & SysDate & "," & SysDate & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.WeitereBeobachter.Trim, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & ",")
+        sb.Append(Datum_Genehmigung & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.Aktenzeichen.Trim, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & ",")
         ' ToString follows the current culture. Under a culture with a decimal comma, 7.25
         ' becomes "7,25", and inside the tuple that would split into two values. Replacing the
         ' comma turns it back into "7.25".
-        sb.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.Abschnitt.Trim, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," & oAufnahme.xWGS84.ToString.Replace(",", ".") & ",")
+        sb.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.Abschnitt.Trim, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," & oAufnahme.xWGS84.ToString.Replace(",", ".") & ",")
         sb.Append(oAufnahme.yWGS84.ToString.Replace(",", ".") & ",")
-        sb.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.Lagebeschreibung.Trim, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False))
+        sb.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oAufnahme.Lagebeschreibung.Trim, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False))
         sb.Append(")")
 
         _MultiInsert_Aufnahmen.Add(sb.ToString)
@@ -1044,15 +1044,15 @@ Public Class clsMultiImport
         ' Flush_Beobachtungen_MultiImport by position. A value that is moved or left out
         ' shifts every column after it.
         sb.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(oBeobachtung.GUID_Daten, Me.Application.Database.OLEDBConnection, ",", True) & "," & _MultiInsert_ID_Daten & ",")
-        sb.Append(CInt(oBeobachtung.ID_Kategorie) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Ortsbezeichnung.Trim, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," & MTB & "," & LAEACellCode & "," & LAEA1CellCode & "," & MTBQ & "," & oBeobachtung.ID_Toleranz & "," & Datum & "," &
-                       NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Monat, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Jahr, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," & oBeobachtung.ID_Art & "," &
+        sb.Append(CInt(oBeobachtung.ID_Kategorie) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Ortsbezeichnung.Trim, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," & MTB & "," & LAEACellCode & "," & LAEA1CellCode & "," & MTBQ & "," & oBeobachtung.ID_Toleranz & "," & Datum & "," &
+                       NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Monat, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Jahr, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," & oBeobachtung.ID_Art & "," &
                        oBeobachtung.ID_Art_Negativnachweis & "," & oBeobachtung.ID_Art_NichtKartiert & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(oBeobachtung.GUID_Beobachter, Me.Application.Database.OLEDBConnection, ",", True) & ",")
-        sb.Append(oBeobachtung.ID_Verhalten & "," & oBeobachtung.ID_Reproduktion & "," & oBeobachtung.ID_Nachweistyp & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(oBeobachtung.GUID_Herkunft, Me.Application.Database.OLEDBConnection, ",", True) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.AnzahlDetails.Trim, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," & oBeobachtung.ID_Einheit & ",")
-        sb.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.AnzahlMaennlich, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.AnzahlWeiblich, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," &
-                  NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.AnzahlBluehend, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.AnzahlNichtBluehend, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," &
+        sb.Append(oBeobachtung.ID_Verhalten & "," & oBeobachtung.ID_Reproduktion & "," & oBeobachtung.ID_Nachweistyp & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(oBeobachtung.GUID_Herkunft, Me.Application.Database.OLEDBConnection, ",", True) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.AnzahlDetails.Trim, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," & oBeobachtung.ID_Einheit & ",")
+        sb.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.AnzahlMaennlich, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.AnzahlWeiblich, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," &
+                  NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.AnzahlBluehend, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.AnzahlNichtBluehend, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," &
                   NORNERIO.Standard.Components.clsGlobalFunctions.FormatBoolean(oBeobachtung.Allochthonie, Me.Application.Database.OLEDBConnection) & ",")
-        sb.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Bemerkung.Trim, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Merkmal.Trim, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," &
-                  NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(oBeobachtung.GUID_Datenbankherkunft, Me.Application.Database.OLEDBConnection, ",", True) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.ReferenzNr.Trim, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," &
+        sb.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Bemerkung.Trim, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Merkmal.Trim, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," &
+                  NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(oBeobachtung.GUID_Datenbankherkunft, Me.Application.Database.OLEDBConnection, ",", True) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.ReferenzNr.Trim, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," &
                   oBeobachtung.RefID & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatBoolean(oBeobachtung.Flag, Me.Application.Database.OLEDBConnection) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatBoolean(oBeobachtung.Flag_Export, Me.Application.Database.OLEDBConnection) & ",")
         ' GUID_User is appended twice because the column list has GUID_User followed by
         ' GUID_Creator. The creator of an imported record is always its user, as on the bulk
@@ -1065,40 +1065,40 @@ Public Class clsMultiImport
         sb.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(oBeobachtung.GUID_Group, Me.Application.Database.OLEDBConnection, ",", True) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(oBeobachtung.GUID_Ort, Me.Application.Database.OLEDBConnection, ",", True) & ",")
         ' The coordinates get the same decimal-comma replacement as in the survey tuple, so
         ' "51,3" is written as 51.3 and does not break the tuple apart.
-        sb.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.sDBHerkunft.Trim, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Hoehe, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," &
-                  NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Region.Trim, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," & oBeobachtung.ID_Qualitaet & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Quelle.Trim, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," &
-                  oBeobachtung.xWGS84.ToString.Replace(",", ".") & "," & oBeobachtung.yWGS84.ToString.Replace(",", ".") & "," & Raster & "," & LAEARaster & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Biotop.Trim, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & ",")
+        sb.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.sDBHerkunft.Trim, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Hoehe, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," &
+                  NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Region.Trim, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," & oBeobachtung.ID_Qualitaet & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Quelle.Trim, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," &
+                  oBeobachtung.xWGS84.ToString.Replace(",", ".") & "," & oBeobachtung.yWGS84.ToString.Replace(",", ".") & "," & Raster & "," & LAEARaster & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Biotop.Trim, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & ",")
         sb.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(oBeobachtung.GUID_Bestimmer, Me.Application.Database.OLEDBConnection, ",", True) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(oBeobachtung.GUID_Sammlung, Me.Application.Database.OLEDBConnection, ",", True) & "," &
                   SysDate & "," & oBeobachtung.ID_AddIn & "," & oBeobachtung.ID_Schicht & "," & oBeobachtung.ID_Deckungsgrad & ",")
         ' With no value set, a Nullable gives an empty string from ToString. With a value, the
         ' culture's decimal comma becomes a point, so 38,5 is passed on as 38.5.
-        sb.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.AnzahlJuvenil, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.AnzahlAdult, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," &
-                  NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.LenUnterarm.ToString.Replace(",", "."), False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Len5Finger.ToString.Replace(",", "."), False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," &
-                  NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.LenDaumen.ToString.Replace(",", "."), False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Masse.ToString.Replace(",", "."), False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," & oBeobachtung.ID_Habitat & "," & oBeobachtung.ID_Material & ",")
+        sb.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.AnzahlJuvenil, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.AnzahlAdult, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," &
+                  NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.LenUnterarm.ToString.Replace(",", "."), False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Len5Finger.ToString.Replace(",", "."), False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," &
+                  NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.LenDaumen.ToString.Replace(",", "."), False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Masse.ToString.Replace(",", "."), False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," & oBeobachtung.ID_Habitat & "," & oBeobachtung.ID_Material & ",")
         sb.Append(oBeobachtung.ID_Besatz & "," & oBeobachtung.ID_Revierstatus & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(oBeobachtung.GUID_Kasten, Me.Application.Database.OLEDBConnection, ",", True) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(oBeobachtung.GUID_Atlas, Me.Application.Database.OLEDBConnection, ",", True) & "," &
                   NORNERIO.Standard.Components.clsGlobalFunctions.FormatBoolean(oBeobachtung.Flag_Service, Me.Application.Database.OLEDBConnection) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatBoolean(oBeobachtung.Flag_Aggregiert, Me.Application.Database.OLEDBConnection) & "," &
-                  NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.AnzahlTFJuvenil, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & ",")
-        sb.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.AnzahlTFAdult, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.AnzahlGeschJuvenil, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," &
-                  NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.AnzahlGeschAdult, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.AnzahlGeschGesamt, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," &
-                  NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.AnzahlWFMaennl, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.AnzahlWFWeibl, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & ",")
-        sb.Append(oBeobachtung.ID_Verwendung & "," & oBeobachtung.ID_Herausgabegenauigkeit & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Ringnummer.Trim, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," &
-                  NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Anzahl_1, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Anzahl_2, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," &
-                  NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Anzahl_3, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & ",")
-        sb.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Anzahl_4, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Anzahl_5, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," &
-                  NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Anzahl_6, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Anzahl_7, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," &
-                  NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Anzahl_8, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Anzahl_9, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," &
-                  NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Anzahl_10, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Anzahl_11, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Anzahl_12, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," &
-                  NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Masse_kg_gesamt.ToString.Replace(",", "."), False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & ",")
+                  NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.AnzahlTFJuvenil, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & ",")
+        sb.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.AnzahlTFAdult, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.AnzahlGeschJuvenil, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," &
+                  NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.AnzahlGeschAdult, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.AnzahlGeschGesamt, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," &
+                  NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.AnzahlWFMaennl, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.AnzahlWFWeibl, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & ",")
+        sb.Append(oBeobachtung.ID_Verwendung & "," & oBeobachtung.ID_Herausgabegenauigkeit & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Ringnummer.Trim, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," &
+                  NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Anzahl_1, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Anzahl_2, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," &
+                  NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Anzahl_3, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & ",")
+        sb.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Anzahl_4, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Anzahl_5, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," &
+                  NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Anzahl_6, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Anzahl_7, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," &
+                  NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Anzahl_8, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Anzahl_9, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," &
+                  NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Anzahl_10, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Anzahl_11, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Anzahl_12, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," &
+                  NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Masse_kg_gesamt.ToString.Replace(",", "."), False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & ",")
         sb.Append(oBeobachtung.ID_Quartiertyp & "," & oBeobachtung.ID_Stadium & "," & oBeobachtung.ID_Substrat & "," & oBeobachtung.ID_Substratzustand & "," & oBeobachtung.ID_Traegerbaum & "," & oBeobachtung.ID_Wuchsstelle & "," & oBeobachtung.ID_Alter & "," &
-                  NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Zentrale, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & ",")
-        sb.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatBoolean(oBeobachtung.Flag_Basisort, Me.Application.Database.OLEDBConnection) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Vector_Grad, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," &
-                  NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Vector_Meter, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.AnzahlMin, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," &
-                  NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.AnzahlMax, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," & oBeobachtung.ID_GenauigkeitDatum & ",")
+                  NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Zentrale, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & ",")
+        sb.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatBoolean(oBeobachtung.Flag_Basisort, Me.Application.Database.OLEDBConnection) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Vector_Grad, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," &
+                  NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Vector_Meter, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.AnzahlMin, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," &
+                  NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.AnzahlMax, False, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," & oBeobachtung.ID_GenauigkeitDatum & ",")
         sb.Append(oBeobachtung.ID_GenauigkeitAnzahl & "," & oBeobachtung.ID_FundTyp & "," & oBeobachtung.ID_Nachweissicherheit & ",")
-        sb.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(oBeobachtung.GUID_Import, Me.Application.Database.OLEDBConnection, ",", True) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Ringserie.Trim, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," &
-                  NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.RingnummerText.Trim, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & ",")
-        sb.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(oBeobachtung.GUID_GeprueftVon, Me.Application.Database.OLEDBConnection, ",", True) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Geprueft_Info.Trim, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False) & "," &
-                  Datum_GeprueftAm & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Erfassungsname.Trim, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.DBNone, False, False, False))
+        sb.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(oBeobachtung.GUID_Import, Me.Application.Database.OLEDBConnection, ",", True) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Ringserie.Trim, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," &
+                  NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.RingnummerText.Trim, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & ",")
+        sb.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(oBeobachtung.GUID_GeprueftVon, Me.Application.Database.OLEDBConnection, ",", True) & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Geprueft_Info.Trim, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," &
+                  Datum_GeprueftAm & "," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oBeobachtung.Erfassungsname.Trim, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False))
         sb.Append(")")
 
         _MultiInsert_Beobachtungen.Add(sb.ToString)
@@ -1268,7 +1268,7 @@ Public Class clsMultiImport
         sbFields.Append(") VALUES ")
 
         Select Case Me.Application.Database.DBMS
-            Case eDBMS.DBOracleOLEDB, eDBMS.DBOracleODP
+            Case eDBMS.eOracle, eDBMS.eOracle
                 sb.Append("INSERT ALL ")
 
                 For Each sValue As String In _MultiInsert_Aufnahmen
@@ -1483,7 +1483,7 @@ Public Class clsMultiImport
             ' and INSERT ALL must end in a query. SELECT 1 FROM DUAL returns exactly one row,
             ' so each INTO inserts once. Two rows give INSERT ALL INTO TBLDATEN (...) VALUES
             ' (a) INTO TBLDATEN (...) VALUES (b) SELECT 1 FROM DUAL.
-            Case eDBMS.DBOracleOLEDB, eDBMS.DBOracleODP
+            Case eDBMS.eOracle, eDBMS.eOracle
                 sb.Append("INSERT ALL ")
 
                 For Each sValue As String In _MultiInsert_Beobachtungen
@@ -1588,7 +1588,7 @@ Public Class clsMultiImport
         sbFields.Append(") VALUES ")
 
         Select Case Me.Application.Database.DBMS
-            Case eDBMS.DBOracleOLEDB, eDBMS.DBOracleODP
+            Case eDBMS.eOracle, eDBMS.eOracle
                 sb.Append("INSERT ALL ")
 
                 For Each sValue As String In _MultiInsert_Beobachtungen_Zusatz
@@ -1652,7 +1652,7 @@ Public Class clsMultiImport
         Dim Result As Boolean
 
         Select Case Me.Application.Database.DBMS
-            Case eDBMS.DBOracleOLEDB, eDBMS.DBOracleODP
+            Case eDBMS.eOracle, eDBMS.eOracle
                 sb.Append("INSERT ALL ")
 
                 For Each sValue As String In _MultiInsert_Beobachtungen_Literatur
@@ -1716,7 +1716,7 @@ Public Class clsMultiImport
         Dim Result As Boolean
 
         Select Case Me.Application.Database.DBMS
-            Case eDBMS.DBOracleOLEDB, eDBMS.DBOracleODP
+            Case eDBMS.eOracle, eDBMS.eOracle
                 sb.Append("INSERT ALL ")
 
                 For Each sValue As String In _MultiInsert_Anzahlen
@@ -1778,7 +1778,7 @@ Public Class clsMultiImport
         Dim Result As Boolean
 
         Select Case Me.Application.Database.DBMS
-            Case eDBMS.DBOracleOLEDB, eDBMS.DBOracleODP
+            Case eDBMS.eOracle, eDBMS.eOracle
                 sb.Append("INSERT ALL ")
 
                 For Each sValue As String In _MultiInsert_AufnahmeDetails
@@ -1840,7 +1840,7 @@ Public Class clsMultiImport
         Dim Result As Boolean
 
         Select Case Me.Application.Database.DBMS
-            Case eDBMS.DBOracleOLEDB, eDBMS.DBOracleODP
+            Case eDBMS.eOracle, eDBMS.eOracle
                 sb.Append("INSERT ALL ")
 
                 For Each sValue As String In _MultiInsert_Details

@@ -75,8 +75,8 @@ Public Class clsMultiImport_Detail
 
             SQL.Append("(")
             SQL.Append(FormatGUID(GUID_Detail, Application.Database.OLEDBConnection, ",", True) & "," & CStr(ID_UF) & "," &
-                      FormatValue(UserItem, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.None, False, False, False) & "," &
-                      FormatValue(Wert, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.None, False, False, False) & "," &
+                      FormatValue(UserItem, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," &
+                      FormatValue(Wert, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & "," &
                       FormatGUID(GUID_Daten, Application.Database.OLEDBConnection, ",", True))
             SQL.Append(")")
 

@@ -139,12 +139,12 @@ Public Class clsMultiImport_Zusatz
 
     Public Property GUID_Daten As String
         Get
-            Return clsGlobalFunctions.FormatGUID_Std(_GUID_Daten)
+            Return Standard.Components.clsGlobalFunctions.FormatGUID_Std(_GUID_Daten)
         End Get
         Set(value As String)
             ' Trimmed before formatting, so surrounding spaces never reach the stored GUID;
             ' Nothing fails at Trim. The getter formats again on every read.
-            Me._GUID_Daten = clsGlobalFunctions.FormatGUID_Std(value.Trim())
+            Me._GUID_Daten = Standard.Components.clsGlobalFunctions.FormatGUID_Std(value.Trim())
 
         End Set
     End Property

@@ -113,18 +113,18 @@ Public Class clsNestVerweis
     End Property
     Public Property GUID_Verweis As String
         Get
-            Return clsGlobalFunctions.FormatGUID_Std(_GUID_Verweis)
+            Return Standard.Components.clsGlobalFunctions.FormatGUID_Std(_GUID_Verweis)
         End Get
         Set(value As String)
             ' Setting the GUID reloads the whole object at once. Unsaved ID changes are lost and
             ' HasChanges goes back to False.
-            _GUID_Verweis = clsGlobalFunctions.FormatGUID_Std(value.Trim())
+            _GUID_Verweis = Standard.Components.clsGlobalFunctions.FormatGUID_Std(value.Trim())
             ReadFromDatabase()
         End Set
     End Property
     Public Property GUID_Nest As String
         Get
-            Return clsGlobalFunctions.FormatGUID_Std(_GUID_Nest)
+            Return Standard.Components.clsGlobalFunctions.FormatGUID_Std(_GUID_Nest)
         End Get
         Set(value As String)
             ' Unlike the ID properties, this does not mark HasChanges. The value is stored as
@@ -134,7 +134,7 @@ Public Class clsNestVerweis
     End Property
     Public Property GUID_Daten As String
         Get
-            Return clsGlobalFunctions.FormatGUID_Std(_GUID_Daten)
+            Return Standard.Components.clsGlobalFunctions.FormatGUID_Std(_GUID_Daten)
         End Get
         Set(value As String)
             _GUID_Daten = value
@@ -147,7 +147,7 @@ Public Class clsNestVerweis
         End Get
         Set(value As Integer)
             ' Assigning the current value again leaves HasChanges untouched.
-            If clsGlobalFunctions.Is_Equal(ID_Alter, value) Then Return
+            If Standard.Components.clsGlobalFunctions.Is_Equal(ID_Alter, value) Then Return
             _HasChanges = True
             _ID_Alter = value
         End Set
@@ -158,7 +158,7 @@ Public Class clsNestVerweis
             Return _ID_Verweistyp
         End Get
         Set(value As clsEnums.eVerweisTyp)
-            If clsGlobalFunctions.Is_Equal(ID_VerweisTyp, value) Then Return
+            If Standard.Components.clsGlobalFunctions.Is_Equal(ID_VerweisTyp, value) Then Return
             _HasChanges = True
             _ID_Verweistyp = value
         End Set
@@ -169,7 +169,7 @@ Public Class clsNestVerweis
             Return _ID_Geschlecht
         End Get
         Set(value As clsEnums.eGeschlecht)
-            If clsGlobalFunctions.Is_Equal(ID_Geschlecht, value) Then Return
+            If Standard.Components.clsGlobalFunctions.Is_Equal(ID_Geschlecht, value) Then Return
             _HasChanges = True
             _ID_Geschlecht = value
         End Set
@@ -180,7 +180,7 @@ Public Class clsNestVerweis
             Return _ID_Fundtyp
         End Get
         Set(value As clsEnums.eFundTyp)
-            If clsGlobalFunctions.Is_Equal(_ID_Fundtyp, value) Then Return
+            If Standard.Components.clsGlobalFunctions.Is_Equal(_ID_Fundtyp, value) Then Return
             _HasChanges = True
             _ID_Fundtyp = value
         End Set
@@ -191,7 +191,7 @@ Public Class clsNestVerweis
     ' *******************************************************************************************
     Public Sub New(Application As clsApplication, GUID_Verweis As String)
         _App = Application
-        _GUID_Verweis = clsGlobalFunctions.FormatGUID_Std(GUID_Verweis)
+        _GUID_Verweis = Standard.Components.clsGlobalFunctions.FormatGUID_Std(GUID_Verweis)
         ' Leaves the object in a defined empty state even when ReadFromDatabase returns early.
         ClearData()
         ReadFromDatabase()
@@ -236,7 +236,7 @@ Public Class clsNestVerweis
         ' columns then come back NULL and fall to the defaults below.
         cmd.Append("LEFT OUTER JOIN tblDaten ON tblNestverweise.GUID_Daten=tblDaten.GUID_Daten ")
         cmd.Append("LEFT OUTER JOIN tblDatenZusatz ON tblNestverweise.GUID_Daten=tblDatenZusatz.GUID_Daten ")
-        cmd.Append("WHERE GUID_Verweis=" & clsGlobalFunctions.FormatGUID(_GUID_Verweis, _App.Database.OLEDBConnection, ",", True))
+        cmd.Append("WHERE GUID_Verweis=" & Standard.Components.clsGlobalFunctions.FormatGUID(_GUID_Verweis, _App.Database.OLEDBConnection, ",", True))
 
         ' Runs inside the current transaction, so uncommitted rows written by it are visible here.
         ds = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, cmd.ToString, _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
@@ -246,29 +246,29 @@ Public Class clsNestVerweis
 
         dw = ds.Tables(0).Rows(0)
 
-        _GUID_Verweis = clsGlobalFunctions.FormatGUID_Std(clsGlobalFunctions.NZ(dw("GUID_Verweis"), "").ToString())
-        _GUID_Nest = clsGlobalFunctions.FormatGUID_Std(clsGlobalFunctions.NZ(dw("GUID_Nest"), "").ToString())
-        _GUID_Daten = clsGlobalFunctions.FormatGUID_Std(clsGlobalFunctions.NZ(dw("GUID_Daten"), "").ToString())
+        _GUID_Verweis = Standard.Components.clsGlobalFunctions.FormatGUID_Std(Standard.Components.clsGlobalFunctions.NZ(dw("GUID_Verweis"), "").ToString())
+        _GUID_Nest = Standard.Components.clsGlobalFunctions.FormatGUID_Std(Standard.Components.clsGlobalFunctions.NZ(dw("GUID_Nest"), "").ToString())
+        _GUID_Daten = Standard.Components.clsGlobalFunctions.FormatGUID_Std(Standard.Components.clsGlobalFunctions.NZ(dw("GUID_Daten"), "").ToString())
 
         ' A link without a bird record carries its own ring data. Otherwise the ring comes from
         ' tblDaten, and the link's own ring columns are ignored.
-        If clsGlobalFunctions.GUID_Empty(_GUID_Daten) = True Then
-            _Zentrale = clsGlobalFunctions.NZ(dw("ZentraleVerweis"), "")
-            _Ringserie = clsGlobalFunctions.NZ(dw("RingserieVerweis"), "")
-            _Ringnummer = clsGlobalFunctions.NZ(dw("RingnummerVerweis"), "")
+        If Standard.Components.clsGlobalFunctions.GUID_Empty(_GUID_Daten) = True Then
+            _Zentrale = Standard.Components.clsGlobalFunctions.NZ(dw("ZentraleVerweis"), "")
+            _Ringserie = Standard.Components.clsGlobalFunctions.NZ(dw("RingserieVerweis"), "")
+            _Ringnummer = Standard.Components.clsGlobalFunctions.NZ(dw("RingnummerVerweis"), "")
         Else
-            _Zentrale = clsGlobalFunctions.NZ(dw("Zentrale"), "")
-            _Ringserie = clsGlobalFunctions.NZ(dw("Ringserie"), "")
-            _Ringnummer = clsGlobalFunctions.NZ(dw("Ringnummer"), "")
+            _Zentrale = Standard.Components.clsGlobalFunctions.NZ(dw("Zentrale"), "")
+            _Ringserie = Standard.Components.clsGlobalFunctions.NZ(dw("Ringserie"), "")
+            _Ringnummer = Standard.Components.clsGlobalFunctions.NZ(dw("Ringnummer"), "")
 
         End If
 
 
         ' NULL becomes 0. For example, a link with no tblDatenZusatz row loads ID_Geschlecht as 0.
-        _ID_Verweistyp = clsGlobalFunctions.NZ(dw("ID_Verweistyp"), 0)
-        _ID_Geschlecht = clsGlobalFunctions.NZ(dw("ID_Geschlecht"), 0)
-        _ID_Fundtyp = clsGlobalFunctions.NZ(dw("ID_Fundtyp"), 0)
-        _ID_Alter = clsGlobalFunctions.NZ(dw("ID_Alter"), 0)
+        _ID_Verweistyp = Standard.Components.clsGlobalFunctions.NZ(dw("ID_Verweistyp"), 0)
+        _ID_Geschlecht = Standard.Components.clsGlobalFunctions.NZ(dw("ID_Geschlecht"), 0)
+        _ID_Fundtyp = Standard.Components.clsGlobalFunctions.NZ(dw("ID_Fundtyp"), 0)
+        _ID_Alter = Standard.Components.clsGlobalFunctions.NZ(dw("ID_Alter"), 0)
 
         ' Freshly loaded values count as unchanged.
         _HasChanges = False
@@ -281,19 +281,19 @@ Public Class clsNestVerweis
         Dim cmd As New StringBuilder
 
         ' Nothing stored, so there is nothing to delete, which counts as success.
-        If clsGlobalFunctions.GUID_Empty(GUID_Verweis) = True Then Return True
+        If Standard.Components.clsGlobalFunctions.GUID_Empty(GUID_Verweis) = True Then Return True
 
         ' This touches every bird record linked to the same nest, not only this link's record. It
         ' must run before the DELETE, because the subquery finds the records through
         ' tblNestverweise.
-        clsGlobalFunctions.UpdateChangeDateByWhereClause(_App, clsCloudTables.eCloudTables.tblDaten, "GUID_Daten IN (SELECT GUID_Daten FROM tblNestverweise WHERE GUID_Nest=" & clsGlobalFunctions.FormatGUID(GUID_Nest, _App.Database.OLEDBConnection, ",", True) & ")", True)
+        clsGlobalFunctions.UpdateChangeDateByWhereClause(_App, clsCloudTables.eCloudTables.tblDaten, "GUID_Daten IN (SELECT GUID_Daten FROM tblNestverweise WHERE GUID_Nest=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Nest, _App.Database.OLEDBConnection, ",", True) & ")", True)
 
         ' Same nest-wide selection as the change date above. It also has to come before the
         ' DELETE, so this link's own record is still matched.
-        Dim sql As String = "UPDATE tblDatenZusatz SET Flag_DataValid=" & clsGlobalFunctions.FormatBoolean(False, _App.Database.OLEDBConnection) & " WHERE GUID_Daten IN (SELECT GUID_Daten FROM tblNestverweise WHERE GUID_Nest=" & clsGlobalFunctions.FormatGUID(GUID_Nest, _App.Database.OLEDBConnection, ",", True) & ")"
+        Dim sql As String = "UPDATE tblDatenZusatz SET Flag_DataValid=" & Standard.Components.clsGlobalFunctions.FormatBoolean(False, _App.Database.OLEDBConnection) & " WHERE GUID_Daten IN (SELECT GUID_Daten FROM tblNestverweise WHERE GUID_Nest=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Nest, _App.Database.OLEDBConnection, ",", True) & ")"
         _App.Database.Execute(sql)
 
-        _App.Database.Execute("DELETE FROM tblNestverweise WHERE GUID_Verweis=" & clsGlobalFunctions.FormatGUID(GUID_Verweis, _App.Database.OLEDBConnection, ",", True))
+        _App.Database.Execute("DELETE FROM tblNestverweise WHERE GUID_Verweis=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Verweis, _App.Database.OLEDBConnection, ",", True))
 
         ' After deletion the object no longer refers to any row.
         Call ClearData()

@@ -196,7 +196,7 @@ Partial Public Class clsOrt
         Get
             Dim iID As Integer
             Select Case _App.Database.DBMS
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.AccessDB, NORNERIO.Standard.BaseClasses.Enums.eDBMS.AccessMDB
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess
                     ' Single quotes are doubled to keep the literal intact, but LIKE still turns %
                     ' and _ in the name into wildcards, and the lookup returns one matching ID.
                     ' Access compares through UPPER on both sides.
@@ -446,7 +446,7 @@ Partial Public Class clsOrt
                         ' The Access branch wraps both sides in UPPER, while the other branch
                         ' compares the trimmed column without UPPER. Because LIKE is used, % or _
                         ' in the input act as wildcards.
-                        Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.AccessDB, NORNERIO.Standard.BaseClasses.Enums.eDBMS.AccessMDB
+                        Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess
                             If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblBiotopReferenz",
                                                              "ID_Biotop=" & _App.Optionen.Options.ID_Biotop &
                                                              " AND LTRIM(RTRIM(UPPER(Biotoptyp))) LIKE UPPER(" &

@@ -150,7 +150,7 @@ Partial Public Class clsOrt
         bemerkung_text = _Bemerkung.Trim
 
         Select Case _App.Database.DBMS
-            Case eDBMS.Oracle
+            Case eDBMS.eOracle
                 ' On Oracle, Bemerkung is limited to 4000 characters in the statement. Longer
                 ' text is queued here with OracleUpdateCLOB_Add, and the pending work is run
                 ' again at 234 once the row exists. For a 4500-character remark, the first
@@ -271,7 +271,7 @@ Partial Public Class clsOrt
         If _App.NetObjects.Query.ExecuteNonQuery > 0 Then
 
             Select Case _App.Database.DBMS
-                Case eDBMS.Oracle
+                Case eDBMS.eOracle
                     _App.NetObjects.Functions.OracleUpdateCLOB_DoWork(_App.Database.OLEDBConnection, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
             End Select
 
@@ -323,7 +323,7 @@ Partial Public Class clsOrt
             Return True
         Else
             Select Case _App.Database.DBMS
-                Case eDBMS.Oracle
+                Case eDBMS.eOracle
                     ' When no row was affected, the queued CLOB text for this record is
                     ' discarded so it is not written by a later save.
                     _App.NetObjects.Functions.OracleUpdateCLOB_Clear()

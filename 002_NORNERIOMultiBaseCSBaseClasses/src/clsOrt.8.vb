@@ -575,7 +575,7 @@ Partial Public Class clsOrt
 
         Dim ID_Ortstyp As Integer
         Select Case _App.Database.DBMS
-            Case eDBMS.MSAccess, eDBMS.SQLServerExpress
+            Case eDBMS.eAccess, eDBMS.eSQLServer
                 ' Access and SQL Server Express compare case-insensitively via UPPER. Other
                 ' systems compare the name as given, so case handling follows their collation.
                 ' Quotes are doubled, but % and _ in the name still act as LIKE wildcards.
@@ -614,7 +614,7 @@ Partial Public Class clsOrt
 
         Dim ID_Ortstyp As Integer
         Select Case _App.Database.DBMS
-            Case eDBMS.MSAccess, eDBMS.SQLServerExpress
+            Case eDBMS.eAccess, eDBMS.eSQLServer
                 ID_Ortstyp = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Ortstyp", "tblOrtstyp", "UPPER(Ortstyp) LIKE UPPER('" & Replace(Ortstyp, "'", "''") & "')", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0)
             Case Else
                 ID_Ortstyp = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Ortstyp", "tblOrtstyp", "Ortstyp LIKE '" & Replace(Ortstyp, "'", "''") & "'", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0)

@@ -616,7 +616,7 @@ Partial Public Class clsOrt
         ' does not exist, except children of the parent GUID excluded below.
         If Standard.Components.clsGlobalFunctions.GUID_Equal(_GUID_Ort, "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}") Then
             Select Case _App.Database.DBMS
-                Case Standard.BaseClasses.Enums.eDBMS.SQLServer2005, Standard.BaseClasses.Enums.eDBMS.SQLServer2008, Standard.BaseClasses.Enums.eDBMS.SQLServer2012
+                Case Standard.BaseClasses.Enums.eDBMS.eSQLServer, Standard.BaseClasses.Enums.eDBMS.eSQLServer, Standard.BaseClasses.Enums.eDBMS.eSQLServer
                     ' Entries with ID_Verwendung of -2 or lower count as disabled and are left
                     ' out unless _ChildsIncludeDisabled is set. NULL is kept.
                     If Not _ChildsIncludeDisabled Then sSQLAddendum = " AND (ID_Verwendung > -2 OR ID_Verwendung IS NULL)"
@@ -652,7 +652,7 @@ Partial Public Class clsOrt
         If Not dataset Is Nothing Then
             For Each row As DataRow In dataset.Tables.Item(0).Rows
                 Select Case _App.Database.DBMS
-                    Case Standard.BaseClasses.Enums.eDBMS.SQLServer2005, Standard.BaseClasses.Enums.eDBMS.SQLServer2008, Standard.BaseClasses.Enums.eDBMS.SQLServer2012
+                    Case Standard.BaseClasses.Enums.eDBMS.eSQLServer, Standard.BaseClasses.Enums.eDBMS.eSQLServer, Standard.BaseClasses.Enums.eDBMS.eSQLServer
                     Case Else
                         ' Counterpart of the exclusion that SQL Server does in its query.
                         ' Without it, children of that parent would show as top-level places.

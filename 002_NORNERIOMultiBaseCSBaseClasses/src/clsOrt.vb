@@ -152,7 +152,7 @@ Partial Public Class clsOrt
                 Else
                     ' The cached details are rebuilt whenever GUID_Ort has changed since they
                     ' were created, so a reloaded site never returns another site's details.
-                    If Not clsGlobalFunctions.GUID_Equal(_Details.GUID_Ort, _GUID_Ort) Then
+                    If Not Standard.Components.clsGlobalFunctions.GUID_Equal(_Details.GUID_Ort, _GUID_Ort) Then
                         _Details = New clsOrtsDetails(_App, _GUID_Ort)
                     End If
                 End If
@@ -179,7 +179,7 @@ Partial Public Class clsOrt
     End Property
     Public ReadOnly Property GUID_Replace As String
         Get
-            Return clsGlobalFunctions.FormatGUID_Std(_GUID_Replace)
+            Return Standard.Components.clsGlobalFunctions.FormatGUID_Std(_GUID_Replace)
         End Get
     End Property
     Public Property Flag_Deleted As Boolean
@@ -207,7 +207,7 @@ Partial Public Class clsOrt
             Dim iCount As Integer = 0
             ' This is queried on every access. A lock row counts only with ID_Locktype above 0
             ' and Flag_Deleted 0 or NULL.
-            iCount += _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblLockStatus", "ID_Locktype > 0 AND (Flag_Deleted = 0 OR Flag_Deleted IS NULL) AND GUID_Item=" & clsGlobalFunctions.FormatGUID(_GUID_Ort, _App.Database.OLEDBConnection, ",", True), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
+            iCount += _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblLockStatus", "ID_Locktype > 0 AND (Flag_Deleted = 0 OR Flag_Deleted IS NULL) AND GUID_Item=" & Standard.Components.clsGlobalFunctions.FormatGUID(_GUID_Ort, _App.Database.OLEDBConnection, ",", True), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
             If iCount > 0 Then
                 Return True
             Else
@@ -222,9 +222,9 @@ Partial Public Class clsOrt
             If ID_AddIn > 0 Then
                 ' An ID_AddIn of 0 or less counts the site's observations across all add-ins.
                 ' Each read runs a fresh count query.
-                iCount += _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblDaten", "GUID_Ort=" & clsGlobalFunctions.FormatGUID(_GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND ID_AddIn=" & ID_AddIn, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
+                iCount += _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblDaten", "GUID_Ort=" & Standard.Components.clsGlobalFunctions.FormatGUID(_GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND ID_AddIn=" & ID_AddIn, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
             Else
-                iCount += _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblDaten", "GUID_Ort=" & clsGlobalFunctions.FormatGUID(_GUID_Ort, _App.Database.OLEDBConnection, ",", True), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
+                iCount += _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblDaten", "GUID_Ort=" & Standard.Components.clsGlobalFunctions.FormatGUID(_GUID_Ort, _App.Database.OLEDBConnection, ",", True), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
             End If
             Return iCount
         End Get
@@ -233,9 +233,9 @@ Partial Public Class clsOrt
         Get
             Dim iCount As Integer = 0
             If ID_AddIn > 0 Then
-                iCount += _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblDaten", "GUID_Ort=" & clsGlobalFunctions.FormatGUID(_GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND ID_FundTyp=" & 540 & " AND ID_AddIn=" & ID_AddIn, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
+                iCount += _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblDaten", "GUID_Ort=" & Standard.Components.clsGlobalFunctions.FormatGUID(_GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND ID_FundTyp=" & 540 & " AND ID_AddIn=" & ID_AddIn, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
             Else
-                iCount += _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblDaten", "GUID_Ort=" & clsGlobalFunctions.FormatGUID(_GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND ID_FundTyp=" & 540, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
+                iCount += _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblDaten", "GUID_Ort=" & Standard.Components.clsGlobalFunctions.FormatGUID(_GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND ID_FundTyp=" & 540, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
             End If
             Return iCount
         End Get
@@ -248,33 +248,33 @@ Partial Public Class clsOrt
                 ' branch keeps them. Together with Count_Beringungen this splits every
                 ' tblDaten row of the site, so for the same ID_AddIn, Beringungen plus
                 ' Wiederfunde equals Beobachtungen.
-                iCount += _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblDaten", "GUID_Ort=" & clsGlobalFunctions.FormatGUID(_GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND (ID_FundTyp <> " & 540 & " OR ID_FundTyp IS NULL) " & " AND ID_AddIn=" & ID_AddIn, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
+                iCount += _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblDaten", "GUID_Ort=" & Standard.Components.clsGlobalFunctions.FormatGUID(_GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND (ID_FundTyp <> " & 540 & " OR ID_FundTyp IS NULL) " & " AND ID_AddIn=" & ID_AddIn, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
             Else
-                iCount += _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblDaten", "GUID_Ort=" & clsGlobalFunctions.FormatGUID(_GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND (ID_FundTyp <> " & 540 & " OR ID_FundTyp IS NULL)", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
+                iCount += _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblDaten", "GUID_Ort=" & Standard.Components.clsGlobalFunctions.FormatGUID(_GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND (ID_FundTyp <> " & 540 & " OR ID_FundTyp IS NULL)", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
             End If
             Return iCount
         End Get
     End Property
     Public ReadOnly Property Count_TimeLineItems As Integer
         Get
-            Return _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblGeometrieTimeLine", "GUID_Ort=" & clsGlobalFunctions.FormatGUID(_GUID_Ort, _App.Database.OLEDBConnection, ",", True), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, False)
+            Return _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblGeometrieTimeLine", "GUID_Ort=" & Standard.Components.clsGlobalFunctions.FormatGUID(_GUID_Ort, _App.Database.OLEDBConnection, ",", True), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, False)
         End Get
     End Property
     Public ReadOnly Property Count_Gefaehrdungen As Integer
         Get
             ' Each journal count filters tblGeometrieJournal by one ID_JournalTyp, so
             ' Gefaehrdungen, Konflikte and Massnahmen never count the same row.
-            Return _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblGeometrieJournal", "GUID_Ort=" & clsGlobalFunctions.FormatGUID(_GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND ID_JournalTyp=" & 1, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, False)
+            Return _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblGeometrieJournal", "GUID_Ort=" & Standard.Components.clsGlobalFunctions.FormatGUID(_GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND ID_JournalTyp=" & 1, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, False)
         End Get
     End Property
     Public ReadOnly Property Count_Konflikte As Integer
         Get
-            Return _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblGeometrieJournal", "GUID_Ort=" & clsGlobalFunctions.FormatGUID(_GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND ID_JournalTyp=" & 2, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, False)
+            Return _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblGeometrieJournal", "GUID_Ort=" & Standard.Components.clsGlobalFunctions.FormatGUID(_GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND ID_JournalTyp=" & 2, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, False)
         End Get
     End Property
     Public ReadOnly Property Count_Massnahmen As Integer
         Get
-            Return _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblGeometrieJournal", "GUID_Ort=" & clsGlobalFunctions.FormatGUID(_GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND ID_JournalTyp=" & 3, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, False)
+            Return _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblGeometrieJournal", "GUID_Ort=" & Standard.Components.clsGlobalFunctions.FormatGUID(_GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND ID_JournalTyp=" & 3, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, False)
         End Get
     End Property
 #End Region
@@ -289,12 +289,12 @@ Partial Public Class clsOrt
     End Property
     Public Property GUID_Ort As String
         Get
-            Return clsGlobalFunctions.FormatGUID_Std(_GUID_Ort)
+            Return Standard.Components.clsGlobalFunctions.FormatGUID_Std(_GUID_Ort)
         End Get
         Set(value As String)
             ' A value that is not a GUID is ignored, and the object keeps its current data.
-            If Not clsGlobalFunctions.IsGUID(value) Then Exit Property
-            _GUID_Ort = clsGlobalFunctions.FormatGUID_Std(value.Trim())
+            If Not Standard.Components.clsGlobalFunctions.IsGUID(value) Then Exit Property
+            _GUID_Ort = Standard.Components.clsGlobalFunctions.FormatGUID_Std(value.Trim())
             ' The old ID must not survive, or the lookup could target the previous site.
             _ID_Ort = 0
             ReadFromDatabase(False)
@@ -302,13 +302,13 @@ Partial Public Class clsOrt
     End Property
     Public Property GUID_Import As String
         Get
-            Return clsGlobalFunctions.FormatGUID_Std(_GUID_Import)
+            Return Standard.Components.clsGlobalFunctions.FormatGUID_Std(_GUID_Import)
         End Get
         Set(value As String)
             ' The empty GUID is turned into "" first, so both mean no import, and swapping one
             ' for the other does not mark a change.
-            If clsGlobalFunctions.GUID_Equal(value, Guid.Empty.ToString()) Then value = ""
-            If clsGlobalFunctions.GUID_Equal(_GUID_Import, value) Then Exit Property
+            If Standard.Components.clsGlobalFunctions.GUID_Equal(value, Guid.Empty.ToString()) Then value = ""
+            If Standard.Components.clsGlobalFunctions.GUID_Equal(_GUID_Import, value) Then Exit Property
             _GUID_Import = value
             _HasChanges = True
         End Set
@@ -331,7 +331,7 @@ Partial Public Class clsOrt
             ' matters on the call that fills the cache, and an empty result is queried again
             ' on every access.
             If _AllChildOrte = "" Then
-                _AllChildOrte = _App.NetObjects.Functions.GetAllChildOrte(clsGlobalFunctions.FormatGUID_Std(_GUID_Ort), _App, IncludeDisabled, False)
+                _AllChildOrte = _App.NetObjects.Functions.GetAllChildOrte(Standard.Components.clsGlobalFunctions.FormatGUID_Std(_GUID_Ort), _App, IncludeDisabled, False)
             End If
             Return _AllChildOrte
         End Get
@@ -341,7 +341,7 @@ Partial Public Class clsOrt
             ' This uses the same caching as ChildOrte_All_GUIDs, so a later call with another
             ' IncludeDisabled gets the string built for the first one.
             If _ChildOrte = "" Then
-                _ChildOrte = _App.NetObjects.Functions.GetChildOrte(clsGlobalFunctions.FormatGUID_Std(_GUID_Ort), _App, "", IncludeDisabled)
+                _ChildOrte = _App.NetObjects.Functions.GetChildOrte(Standard.Components.clsGlobalFunctions.FormatGUID_Std(_GUID_Ort), _App, "", IncludeDisabled)
             End If
             Return _ChildOrte
         End Get
@@ -385,7 +385,7 @@ Partial Public Class clsOrt
             ElseIf Index < 0 Or Index >= Mapping_Regionen_Count Then
                 Return Nothing
             Else
-                Dim sGUID As String = clsGlobalFunctions.FormatGUID_Std(_Mapping_Regionen(Index).GUID_Region)
+                Dim sGUID As String = Standard.Components.clsGlobalFunctions.FormatGUID_Std(_Mapping_Regionen(Index).GUID_Region)
                 ' Each call builds a new clsRegion; a mapping without a region GUID gives
                 ' Nothing.
                 If sGUID <> "" Then
@@ -418,41 +418,41 @@ Partial Public Class clsOrt
                     sSQL.Append("INNER JOIN tblFFHKBS ON tblFFHBewertung.ID_KBS=tblFFHKBS.ID_KBS ")
                     sSQL.Append("WHERE tblFFHKBS.ID_Projekt=1 AND ")
                     Select Case _App.Database.DBMS
-                        Case eDBMS.SQLServer
+                        Case eDBMS.eSQLServer
                             sSQL.Append("ISNULL(tblFFHKBS.Flag_Deleted,0)=0 AND ")
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             sSQL.Append("NVL(tblFFHKBS.Flag_Deleted,0)=0 AND ")
-                        Case eDBMS.PostgreSQL
+                        Case eDBMS.ePostGreSQL
                             sSQL.Append("COALESCE(tblFFHKBS.Flag_Deleted,0)=0 AND ")
                     End Select
                     ' The four Gesamtbewertung criteria are left out, so Anzahl counts only
                     ' the single-criterion rows per species and year.
                     sSQL.Append("NOT tblFFHBewertung.ID_KBS IN (" & _App.NetObjects.Functions.GetIDKBS(clsEnums.eKBSGruppe.Gesamtbewertung_Beeinträchtigungen) & "," & _App.NetObjects.Functions.GetIDKBS(clsEnums.eKBSGruppe.Gesamtbewertung_Jahr) & "," & _App.NetObjects.Functions.GetIDKBS(clsEnums.eKBSGruppe.Gesamtbewertung_Zustand_Habitat) & "," & _App.NetObjects.Functions.GetIDKBS(clsEnums.eKBSGruppe.Gesamtbewertung_Zustand_Population) & ") ")
                     Select Case _App.Database.DBMS
-                        Case eDBMS.SQLServer
+                        Case eDBMS.eSQLServer
                             ' A row counts only if it holds a rating or some value. NULL
                             ' numbers become -1 and fail the test, but 0 passes, so a row with
                             ' only Wert_Long = 0 is counted.
                             sSQL.Append("AND (ISNULL(Bewertung,0) > 0 OR ISNULL(Bewertung_Gutachterlich,0) > 0 OR ISNULL(Wert_String,'') <> '' OR ISNULL(Wert,'') <> ''  OR ISNULL(Wert_Long,-1) <> -1 OR ISNULL(Wert_Double,-1) <> -1) ")
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             sSQL.Append("AND (NVL(Bewertung,0) > 0 OR NVL(Bewertung_Gutachterlich,0) > 0 OR Wert_String <> '' OR Wert <> '' OR NVL(Wert_Long,-1) <> -1 OR NVL(Wert_Double,-1) <> -1) ")
-                        Case eDBMS.PostgreSQL
+                        Case eDBMS.ePostGreSQL
                             sSQL.Append("AND (COALESCE(Bewertung,0) > 0 OR COALESCE(Bewertung_Gutachterlich,0) > 0 OR COALESCE(Wert_String,'') <> '' OR COALESCE(Wert,'') <> '' OR COALESCE(Wert_Long,-1) <> -1 OR COALESCE(Wert_Double,-1) <> -1) ")
                     End Select
-                    sSQL.Append("AND tblFFHBewertung.GUID_Ort=" & clsGlobalFunctions.FormatGUID(GUID_Ort, Application.Database.DBMS, ",", True) & " ")
+                    sSQL.Append("AND tblFFHBewertung.GUID_Ort=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Ort, Application.Database.DBMS, ",", True) & " ")
                     sSQL.Append("GROUP BY tblFFHBewertung.ID_Art, Jahr ")
                     sSQL.Append("ORDER BY tblFFHBewertung.ID_Art, Jahr")
                     pDataset = Application.Database.GetDataset(sSQL.ToString())
                     For Each pRow As DataRow In pDataset.Tables(0).Rows
                         pFFHData = New udtFFHData
                         ' NZ turns a NULL Jahr, ID or count into 0.
-                        pFFHData.Jahr = CInt(clsGlobalFunctions.NZ(pRow("Jahr"), 0))
-                        pFFHData.ID_Art = CInt(clsGlobalFunctions.NZ(pRow("ID_Art"), 0))
+                        pFFHData.Jahr = CInt(Standard.Components.clsGlobalFunctions.NZ(pRow("Jahr"), 0))
+                        pFFHData.ID_Art = CInt(Standard.Components.clsGlobalFunctions.NZ(pRow("ID_Art"), 0))
                         pFFHData.ID_LRT = 0
-                        pFFHData.Anzahl = CInt(clsGlobalFunctions.NZ(pRow("Anzahl"), 0))
+                        pFFHData.Anzahl = CInt(Standard.Components.clsGlobalFunctions.NZ(pRow("Anzahl"), 0))
                         ' A species is labelled by its BfN_Code, while a habitat type below
                         ' takes the German LRT text with code.
-                        pFFHData.Bezeichnung = Application.NetObjects.ArtData.ArtData(CInt(clsGlobalFunctions.NZ(pRow("ID_Art"), 0))).BfN_Code
+                        pFFHData.Bezeichnung = Application.NetObjects.ArtData.ArtData(CInt(Standard.Components.clsGlobalFunctions.NZ(pRow("ID_Art"), 0))).BfN_Code
                         pList.Add(pFFHData)
                     Next
                 End If
@@ -463,35 +463,35 @@ Partial Public Class clsOrt
                     sSQL.Append("INNER JOIN tblFFHKBSLRT ON tblFFHLRTBewertung.ID_KBSLRT=tblFFHKBSLRT.ID_KBSLRT ")
                     sSQL.Append("WHERE ")
                     Select Case _App.Database.DBMS
-                        Case eDBMS.SQLServer
+                        Case eDBMS.eSQLServer
                             sSQL.Append("ISNULL(tblFFHKBSLRT.Flag_Deleted,0)=0 AND ")
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             sSQL.Append("NVL(tblFFHKBSLRT.Flag_Deleted,0)=0 AND ")
-                        Case eDBMS.PostgreSQL
+                        Case eDBMS.ePostGreSQL
                             sSQL.Append("COALESCE(tblFFHKBSLRT.Flag_Deleted,0)=0 AND ")
                     End Select
                     ' The same exclusion applies to habitat types, using the four
                     ' Gesamtbewertung groups of the LRT catalogue.
                     sSQL.Append("NOT tblFFHLRTBewertung.ID_KBSLRT IN (" & _App.NetObjects.Functions.GetIDKBSLRT(clsEnums.eKBSLRTGruppe.Gesamtbewertung_Beeinträchtigungen) & "," & _App.NetObjects.Functions.GetIDKBSLRT(clsEnums.eKBSLRTGruppe.Gesamtbewertung_Jahr) & "," & _App.NetObjects.Functions.GetIDKBSLRT(clsEnums.eKBSLRTGruppe.Gesamtbewertung_Habitatstrukturen) & "," & _App.NetObjects.Functions.GetIDKBSLRT(clsEnums.eKBSLRTGruppe.Gesamtbewertung_Arteninventar) & ") ")
                     Select Case _App.Database.DBMS
-                        Case eDBMS.SQLServer
+                        Case eDBMS.eSQLServer
                             sSQL.Append("AND (ISNULL(Bewertung,0) > 0 OR ISNULL(Bewertung_Gutachterlich,0) > 0 OR ISNULL(Wert_String,'') <> '' OR ISNULL(Wert,'') <> ''  OR ISNULL(Wert_Long,-1) <> -1 OR ISNULL(Wert_Double,-1) <> -1) ")
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             sSQL.Append("AND (NVL(Bewertung,0) > 0 OR NVL(Bewertung_Gutachterlich,0) > 0 OR Wert_String <> '' OR Wert <> '' OR NVL(Wert_Long,-1) <> -1 OR NVL(Wert_Double,-1) <> -1) ")
-                        Case eDBMS.PostgreSQL
+                        Case eDBMS.ePostGreSQL
                             sSQL.Append("AND (COALESCE(Bewertung,0) > 0 OR COALESCE(Bewertung_Gutachterlich,0) > 0 OR COALESCE(Wert_String,'') <> '' OR COALESCE(Wert,'') <> '' OR COALESCE(Wert_Long,-1) <> -1 OR COALESCE(Wert_Double,-1) <> -1) ")
                     End Select
-                    sSQL.Append("AND tblFFHLRTBewertung.GUID_Ort=" & clsGlobalFunctions.FormatGUID(GUID_Ort, Application.Database.DBMS, ",", True) & " ")
+                    sSQL.Append("AND tblFFHLRTBewertung.GUID_Ort=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Ort, Application.Database.DBMS, ",", True) & " ")
                     sSQL.Append("GROUP BY tblFFHLRTBewertung.ID_LRT, Jahr ")
                     sSQL.Append("ORDER BY tblFFHLRTBewertung.ID_LRT, Jahr")
                     pDataset = Application.Database.GetDataset(sSQL.ToString())
                     For Each pRow As DataRow In pDataset.Tables(0).Rows
                         pFFHData = New udtFFHData
-                        pFFHData.Jahr = CInt(clsGlobalFunctions.NZ(pRow("Jahr"), 0))
+                        pFFHData.Jahr = CInt(Standard.Components.clsGlobalFunctions.NZ(pRow("Jahr"), 0))
                         pFFHData.ID_Art = 0
-                        pFFHData.ID_LRT = CInt(clsGlobalFunctions.NZ(pRow("ID_LRT"), 0))
-                        pFFHData.Anzahl = CInt(clsGlobalFunctions.NZ(pRow("Anzahl"), 0))
-                        pFFHData.Bezeichnung = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.LRTwithCode, CStr(clsGlobalFunctions.NZ(pRow("ID_LRT"), 0)), clsEnums.eSprache.German)
+                        pFFHData.ID_LRT = CInt(Standard.Components.clsGlobalFunctions.NZ(pRow("ID_LRT"), 0))
+                        pFFHData.Anzahl = CInt(Standard.Components.clsGlobalFunctions.NZ(pRow("Anzahl"), 0))
+                        pFFHData.Bezeichnung = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.LRTwithCode, CStr(Standard.Components.clsGlobalFunctions.NZ(pRow("ID_LRT"), 0)), clsEnums.eSprache.German)
                         pList.Add(pFFHData)
                     Next
                 End If
@@ -509,7 +509,7 @@ Partial Public Class clsOrt
             Else
                 sGUID = GUID_Ort
                 For Each pMapping As clsRegionMappingDaten In _Mapping_Regionen
-                    If clsGlobalFunctions.GUID_Equal(pMapping.GUID_Ort, sGUID) And Not clsGlobalFunctions.GUID_Empty(pMapping.GUID_Zentrale) Then
+                    If Standard.Components.clsGlobalFunctions.GUID_Equal(pMapping.GUID_Ort, sGUID) And Not Standard.Components.clsGlobalFunctions.GUID_Empty(pMapping.GUID_Zentrale) Then
                         Return _App.NetObjects.BirdBaseZentralen.ZentraleByGUID(pMapping.GUID_Zentrale).Zentrale
                     End If
                 Next
@@ -519,7 +519,7 @@ Partial Public Class clsOrt
                 For i As Integer = Parents - 1 To 0 Step -1
                     sGUID = Parent(i).GUID_Ort
                     For Each pMapping As clsRegionMappingDaten In _Mapping_Regionen
-                        If clsGlobalFunctions.GUID_Equal(pMapping.GUID_Ort, sGUID) And Not clsGlobalFunctions.GUID_Empty(pMapping.GUID_Zentrale) Then
+                        If Standard.Components.clsGlobalFunctions.GUID_Equal(pMapping.GUID_Ort, sGUID) And Not Standard.Components.clsGlobalFunctions.GUID_Empty(pMapping.GUID_Zentrale) Then
                             Return _App.NetObjects.BirdBaseZentralen.ZentraleByGUID(pMapping.GUID_Zentrale).Zentrale
                         End If
                     Next

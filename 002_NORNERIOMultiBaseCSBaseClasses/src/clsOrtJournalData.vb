@@ -286,7 +286,7 @@ Public Class clsOrtJournalData
 			If IsDate(_Datum_Ende) Then Datum_Ende_String = FormatDate(_Datum_Ende, Application.Database.OLEDBConnection)
 			DatenClobFeld = _Bemerkung.Trim
 			Select Case Application.Database.DBMS
-				Case eDBMS.Oracle
+				Case eDBMS.eOracle
 					' On Oracle, a remark longer than 4000 characters is queued as a separate CLOB
 					' update keyed on this entry's GUID. The statement itself carries only the
 					' first 4000 characters. For example, a 5000-character remark writes 4000 in
@@ -327,7 +327,7 @@ Public Class clsOrtJournalData
 
 			If Application.NetObjects.Query.ExecuteNonQuery > 0 Then
 				Select Case Application.Database.DBMS
-					Case eDBMS.Oracle
+					Case eDBMS.eOracle
 						' The queued CLOB update runs only after the row write affected at least
 						' one row. On failure the queue is cleared instead, so a stale remark is
 						' not applied later.
@@ -340,7 +340,7 @@ Public Class clsOrtJournalData
 			Else
 				' _HasChanges stays True here, so a later Store tries again.
 				Select Case Application.Database.DBMS
-					Case eDBMS.Oracle
+					Case eDBMS.eOracle
 						Application.NetObjects.Functions.OracleUpdateCLOB_Clear()
 				End Select
 				Return False

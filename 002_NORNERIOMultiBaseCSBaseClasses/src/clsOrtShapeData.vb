@@ -30,10 +30,10 @@ Public Class clsOrtShapeData
 
     Property GUID_GeometrieShapeData() As String
         Get
-            Return clsGlobalFunctions.FormatGUID_Std(_GUID_GeometrieShapeData)
+            Return Standard.Components.clsGlobalFunctions.FormatGUID_Std(_GUID_GeometrieShapeData)
         End Get
         Set(ByVal Value As String)
-            _GUID_GeometrieShapeData = clsGlobalFunctions.FormatGUID_Std(Value.Trim)
+            _GUID_GeometrieShapeData = Standard.Components.clsGlobalFunctions.FormatGUID_Std(Value.Trim)
             ' Setting the id reloads the row. If no row exists, the other fields keep their
             ' current values.
             Call ReadFromDatabase()
@@ -42,14 +42,14 @@ Public Class clsOrtShapeData
 
     Property GUID_Ort() As String
         Get
-            Return clsGlobalFunctions.FormatGUID_Std(_GUID_Ort)
+            Return Standard.Components.clsGlobalFunctions.FormatGUID_Std(_GUID_Ort)
         End Get
         Set(ByVal Value As String)
             ' GUID_Equal is used, so a differently formatted form of the same GUID does not
             ' count as a change.
-            If Not clsGlobalFunctions.GUID_Equal(_GUID_Ort, Value) Then
+            If Not Standard.Components.clsGlobalFunctions.GUID_Equal(_GUID_Ort, Value) Then
                 _HasChanges = True
-                _GUID_Ort = clsGlobalFunctions.FormatGUID_Std(Value.Trim)
+                _GUID_Ort = Standard.Components.clsGlobalFunctions.FormatGUID_Std(Value.Trim)
             End If
         End Set
     End Property
@@ -158,7 +158,7 @@ Public Class clsOrtShapeData
     Sub New(ByVal Application As clsApplication, ByVal GUID_GeometrieShapeData As String)
         Try
             Me.Application = Application
-            _GUID_GeometrieShapeData = clsGlobalFunctions.FormatGUID_Std(GUID_GeometrieShapeData)
+            _GUID_GeometrieShapeData = Standard.Components.clsGlobalFunctions.FormatGUID_Std(GUID_GeometrieShapeData)
             ' Clear leaves the id alone, so it is set before Clear.
             Call Clear()
             Call ReadFromDatabase()
@@ -173,7 +173,7 @@ Public Class clsOrtShapeData
             ' An empty id makes ReadFromDatabase look up the row by location and field name.
             _GUID_GeometrieShapeData = ""
             Call Clear()
-            _GUID_Ort = clsGlobalFunctions.FormatGUID_Std(GUID_Ort)
+            _GUID_Ort = Standard.Components.clsGlobalFunctions.FormatGUID_Std(GUID_Ort)
             ' The name is stored untrimmed here. The lookup trims it.
             _FieldName = FieldName
             Call ReadFromDatabase()
@@ -194,9 +194,9 @@ Public Class clsOrtShapeData
             ' Oracle and SQL Server compare the trimmed name ignoring case. Other systems
             ' compare the trimmed name as it is.
             Select Case Application.Database.DBMS
-                Case eDBMS.Oracle
+                Case eDBMS.eOracle
                     strTemp = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_GeometrieShapeData", "tblGeometrieShapeData", "GUID_Ort=" & FormatGUID(GUID_Ort, Application.Database.OLEDBConnection, ",") & " AND LTRIM(RTRIM(UPPER(FieldName)))=UPPER(" & FormatValue(_FieldName.Trim, True, , , Application.Database.DBMS) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "").ToString
-                Case eDBMS.SQLServer
+                Case eDBMS.eSQLServer
                     strTemp = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_GeometrieShapeData", "tblGeometrieShapeData", "GUID_Ort=" & FormatGUID(GUID_Ort, Application.Database.OLEDBConnection, ",") & " AND LTRIM(RTRIM(UPPER(FieldName)))=UPPER(" & FormatValue(_FieldName.Trim, True, , , Application.Database.DBMS) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "").ToString
                 Case Else
                     strTemp = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_GeometrieShapeData", "tblGeometrieShapeData", "GUID_Ort=" & FormatGUID(GUID_Ort, Application.Database.OLEDBConnection, ",") & " AND LTRIM(RTRIM(FieldName))=" & FormatValue(_FieldName.Trim, True, , , Application.Database.DBMS), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "").ToString
@@ -240,9 +240,9 @@ Public Class clsOrtShapeData
         ' held.
         Dim strGSD_Guid As String
         Select Case Application.Database.DBMS
-            Case eDBMS.Oracle
+            Case eDBMS.eOracle
                 strGSD_Guid = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_GeometrieShapeData", "tblGeometrieShapeData", "GUID_Ort=" & FormatGUID(_GUID_Ort, Application.Database.OLEDBConnection, ",") & " AND LTRIM(RTRIM(UPPER(FieldName)))=UPPER(" & FormatValue(_FieldName.Trim, True, , , Application.Database.DBMS) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "").ToString
-            Case eDBMS.SQLServer
+            Case eDBMS.eSQLServer
                 strGSD_Guid = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_GeometrieShapeData", "tblGeometrieShapeData", "GUID_Ort=" & FormatGUID(_GUID_Ort, Application.Database.OLEDBConnection, ",") & " AND LTRIM(RTRIM(UPPER(FieldName)))=UPPER(" & FormatValue(_FieldName.Trim, True, , , Application.Database.DBMS) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "").ToString
             Case Else
                 strGSD_Guid = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_GeometrieShapeData", "tblGeometrieShapeData", "GUID_Ort=" & FormatGUID(_GUID_Ort, Application.Database.OLEDBConnection, ",") & " AND LTRIM(RTRIM(FieldName))=" & FormatValue(_FieldName.Trim, True, , , Application.Database.DBMS),
@@ -258,7 +258,7 @@ Public Class clsOrtShapeData
 
         Dim strTemp As String = _Value.Trim
         Select Case Application.Database.DBMS
-            Case eDBMS.Oracle
+            Case eDBMS.eOracle
                 Call Application.NetObjects.Functions.OracleUpdateCLOB_DoWork(Application.Database.OLEDBConnection, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction)
                 ' Oracle text longer than 4000 characters is queued for OracleUpdateCLOB_Add,
                 ' and only its first 4000 characters go into the statement. For example, 5000
@@ -297,7 +297,7 @@ Public Class clsOrtShapeData
         ' location's geometry is updated unless UpdateChangeDate is False.
         If Application.NetObjects.Query.ExecuteNonQuery > 0 Then
             Select Case Application.Database.DBMS
-                Case eDBMS.Oracle
+                Case eDBMS.eOracle
                     Call Application.NetObjects.Functions.OracleUpdateCLOB_DoWork(Application.Database.OLEDBConnection, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction)
             End Select
             _HasChanges = False
@@ -308,7 +308,7 @@ Public Class clsOrtShapeData
         End If
         ' Fehler beim Insert / Update
         Select Case Application.Database.DBMS
-            Case eDBMS.Oracle
+            Case eDBMS.eOracle
                 Call Application.NetObjects.Functions.OracleUpdateCLOB_Clear()
         End Select
         Return False

@@ -18,10 +18,10 @@ Public Class clsOrtTimeLineData
     Public Property Application As clsApplication
     Public Property GUID_GeometrieTimeLine As String
         Get
-            Return clsGlobalFunctions.FormatGUID_Std(_GUID_GeometrieTimeLine)
+            Return Standard.Components.clsGlobalFunctions.FormatGUID_Std(_GUID_GeometrieTimeLine)
         End Get
         Set(value As String)
-            _GUID_GeometrieTimeLine = clsGlobalFunctions.FormatGUID_Std(value.Trim)
+            _GUID_GeometrieTimeLine = Standard.Components.clsGlobalFunctions.FormatGUID_Std(value.Trim)
             ' Fields are overwritten only when a matching row exists; for an unknown GUID the
             ' previous values and change flag stay in place.
             ReadFromDatabase()
@@ -66,11 +66,11 @@ Public Class clsOrtTimeLineData
     End Property
     Public Property GUID_Ort As String
         Get
-            Return clsGlobalFunctions.FormatGUID_Std(_GUID_Ort)
+            Return Standard.Components.clsGlobalFunctions.FormatGUID_Std(_GUID_Ort)
         End Get
         Set(value As String)
-            If Not clsGlobalFunctions.GUID_Equal(value, _GUID_Ort) Then
-                _GUID_Ort = clsGlobalFunctions.FormatGUID_Std(value.Trim)
+            If Not Standard.Components.clsGlobalFunctions.GUID_Equal(value, _GUID_Ort) Then
+                _GUID_Ort = Standard.Components.clsGlobalFunctions.FormatGUID_Std(value.Trim)
                 ' Empties the cached name so that Ortsbezeichnung looks it up again for the new
                 ' location.
                 _Ortsbezeichnung = ""
@@ -95,7 +95,7 @@ Public Class clsOrtTimeLineData
         Get
             ' The label is looked up only while the cache is empty, so an empty result is queried
             ' again on each access.
-            If _TimeLineTyp.Trim = "" Then _TimeLineTyp = clsGlobalFunctions.NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ItemValue", "tblUserRefList",
+            If _TimeLineTyp.Trim = "" Then _TimeLineTyp = Standard.Components.clsGlobalFunctions.NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ItemValue", "tblUserRefList",
             "ID_URef=" & _ID_TimeLineTyp, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction), 0)
             Return _TimeLineTyp
         End Get
@@ -103,8 +103,8 @@ Public Class clsOrtTimeLineData
     Public ReadOnly Property Ortsbezeichnung As String
         Get
             If _Ortsbezeichnung.Trim = "" Then
-                _Ortsbezeichnung = clsGlobalFunctions.NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "Ortsbezeichnung", "tblGeometrie",
-                        "GUID_Ort=" & clsGlobalFunctions.FormatGUID(_GUID_Ort, Application.Database.OLEDBConnection, ",", True), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction), "")
+                _Ortsbezeichnung = Standard.Components.clsGlobalFunctions.NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "Ortsbezeichnung", "tblGeometrie",
+                        "GUID_Ort=" & Standard.Components.clsGlobalFunctions.FormatGUID(_GUID_Ort, Application.Database.OLEDBConnection, ",", True), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction), "")
             End If
             Return _Ortsbezeichnung
         End Get
@@ -143,7 +143,7 @@ Public Class clsOrtTimeLineData
         Try
             Me.Application = Application
 
-            _GUID_GeometrieTimeLine = clsGlobalFunctions.FormatGUID_Std(GUID_GeometrieTimeLine)
+            _GUID_GeometrieTimeLine = Standard.Components.clsGlobalFunctions.FormatGUID_Std(GUID_GeometrieTimeLine)
             _ID_TimeLineTyp = 0
 
             Me.Clear()
@@ -160,18 +160,18 @@ Public Class clsOrtTimeLineData
         If _GUID_GeometrieTimeLine.Trim = "" Then Exit Sub
 
         DS = Application.NetObjects.Access.GetDataSet(Application.Database.OLEDBConnection, "SELECT * FROM tblGeometrieTimeLine WHERE GUID_GeometrieTimeLine=" &
-            clsGlobalFunctions.FormatGUID(_GUID_GeometrieTimeLine, Application.Database.OLEDBConnection, ",", True),
+            Standard.Components.clsGlobalFunctions.FormatGUID(_GUID_GeometrieTimeLine, Application.Database.OLEDBConnection, ",", True),
             Application.Database.CommandTimeOut, False, Application.Database.OLEDBTransaction)
         If DS Is Nothing Then Exit Sub
         If DS.Tables(0).Rows.Count = 0 Then Exit Sub
 
         With DS.Tables(0).Rows(0)
-            _GUID_GeometrieTimeLine = clsGlobalFunctions.FormatGUID_Std(clsGlobalFunctions.NZ(.Item("GUID_GeometrieTimeLine"), "").ToString)
-            _ID_TimeLineTyp = clsGlobalFunctions.NZ(.Item("ID_TimeLineTyp"), 0)
-            _GUID_Ort = clsGlobalFunctions.FormatGUID_Std(clsGlobalFunctions.NZ(.Item("GUID_Ort"), "").ToString)
-            _Bemerkung = clsGlobalFunctions.RemoveInvalidChars(clsGlobalFunctions.NZ(.Item("Bemerkung"), "").ToString)
-            _Beschreibung = clsGlobalFunctions.NZ(.Item("Beschreibung"), "").ToString
-            _Datum = clsGlobalFunctions.NZ(DS.Tables(0).Rows(0).Item("Datum"), Nothing)
+            _GUID_GeometrieTimeLine = Standard.Components.clsGlobalFunctions.FormatGUID_Std(Standard.Components.clsGlobalFunctions.NZ(.Item("GUID_GeometrieTimeLine"), "").ToString)
+            _ID_TimeLineTyp = Standard.Components.clsGlobalFunctions.NZ(.Item("ID_TimeLineTyp"), 0)
+            _GUID_Ort = Standard.Components.clsGlobalFunctions.FormatGUID_Std(Standard.Components.clsGlobalFunctions.NZ(.Item("GUID_Ort"), "").ToString)
+            _Bemerkung = Standard.Components.clsGlobalFunctions.RemoveInvalidChars(Standard.Components.clsGlobalFunctions.NZ(.Item("Bemerkung"), "").ToString)
+            _Beschreibung = Standard.Components.clsGlobalFunctions.NZ(.Item("Beschreibung"), "").ToString
+            _Datum = Standard.Components.clsGlobalFunctions.NZ(DS.Tables(0).Rows(0).Item("Datum"), Nothing)
 
             ' This matches the default Date value in its dd.MM.yyyy text form, and today's date is
             ' used in its place.
@@ -195,57 +195,57 @@ Public Class clsOrtTimeLineData
         If _GUID_Ort.Trim = "" Then Return False
 
         ' The first save of a new entry creates its GUID here.
-        If _GUID_GeometrieTimeLine = "" Then _GUID_GeometrieTimeLine = clsGlobalFunctions.FormatGUID_Std(Guid.NewGuid.ToString)
+        If _GUID_GeometrieTimeLine = "" Then _GUID_GeometrieTimeLine = Standard.Components.clsGlobalFunctions.FormatGUID_Std(Guid.NewGuid.ToString)
 
         ' This drops the time part; e.g. 14:30 on a day is stored as that day at 00:00.
         If IsDate(_Datum) Then _Datum = New Date(_Datum.Year, _Datum.Month, _Datum.Day)
 
-        strDatum = clsGlobalFunctions.FormatDate(_Datum, Application.Database.OLEDBConnection)
+        strDatum = Standard.Components.clsGlobalFunctions.FormatDate(_Datum, Application.Database.OLEDBConnection)
         strBemerkung = _Bemerkung.Trim
 
         Select Case Application.Database.DBMS
-            Case Enums.eDBMS.Oracle
+            Case Enums.eDBMS.eOracle
                 'mit UPDATE-Funktion füllen
                 Application.NetObjects.Functions.OracleUpdateCLOB_DoWork(Application.Database.OLEDBConnection, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction)
                 ' Remarks over 4000 characters are queued for a separate CLOB update, and only the
                 ' first 4000 go into the statement; e.g. 5000 characters give 4000 inline and the
                 ' full text through the queue.
                 If strBemerkung.Length > 4000 Then
-                    Application.NetObjects.Functions.OracleUpdateCLOB_Add("tblGeometrieTimeLine", "Bemerkung", strBemerkung, "GUID_GeometrieTimeLine=" & clsGlobalFunctions.FormatGUID(_GUID_GeometrieTimeLine, Application.Database.OLEDBConnection, ",", True))
+                    Application.NetObjects.Functions.OracleUpdateCLOB_Add("tblGeometrieTimeLine", "Bemerkung", strBemerkung, "GUID_GeometrieTimeLine=" & Standard.Components.clsGlobalFunctions.FormatGUID(_GUID_GeometrieTimeLine, Application.Database.OLEDBConnection, ",", True))
                     strBemerkung = strBemerkung.Substring(0, 4000)
                 End If
         End Select
 
         ' Insert or update is chosen by whether a row with this GUID already exists.
         If Application.NetObjects.Access.DCount(Application.Database.OLEDBConnection, "*", "tblGeometrieTimeLine", "GUID_GeometrieTimeLine=" &
-            clsGlobalFunctions.FormatGUID(_GUID_GeometrieTimeLine, Application.Database.OLEDBConnection, ",", True), Application.Database.CommandTimeOut,
+            Standard.Components.clsGlobalFunctions.FormatGUID(_GUID_GeometrieTimeLine, Application.Database.OLEDBConnection, ",", True), Application.Database.CommandTimeOut,
             Application.Database.OLEDBTransaction) = 0 Then
 
             strSQL.Append("INSERT INTO tblGeometrieTimeLine (")
             strSQL.Append("GUID_GeometrieTimeLine,GUID_Ort,Beschreibung,ID_TimeLineTyp,Bemerkung,Datum")
             strSQL.Append(") VALUES (")
-            strSQL.Append(clsGlobalFunctions.FormatGUID(_GUID_GeometrieTimeLine, Application.Database.OLEDBConnection, ",", True) & "," &
-                    clsGlobalFunctions.FormatGUID(_GUID_Ort, Application.Database.OLEDBConnection, ",", True) & "," &
-                    clsGlobalFunctions.FormatValue(_Beschreibung, True, True) & "," &
-                    clsGlobalFunctions.FormatValue(_ID_TimeLineTyp, False, True) & "," &
-                    clsGlobalFunctions.FormatValue(strBemerkung, True, True) & ",")
+            strSQL.Append(Standard.Components.clsGlobalFunctions.FormatGUID(_GUID_GeometrieTimeLine, Application.Database.OLEDBConnection, ",", True) & "," &
+                    Standard.Components.clsGlobalFunctions.FormatGUID(_GUID_Ort, Application.Database.OLEDBConnection, ",", True) & "," &
+                    Standard.Components.clsGlobalFunctions.FormatValue(_Beschreibung, True, True) & "," &
+                    Standard.Components.clsGlobalFunctions.FormatValue(_ID_TimeLineTyp, False, True) & "," &
+                    Standard.Components.clsGlobalFunctions.FormatValue(strBemerkung, True, True) & ",")
             strSQL.Append(strDatum & ")")
             Application.NetObjects.Query.InitQuery(strSQL.ToString)
         Else
             strSQL.Append("UPDATE tblGeometrieTimeLine SET ")
-            strSQL.Append("GUID_Ort=" & clsGlobalFunctions.FormatGUID(_GUID_Ort, Application.Database.OLEDBConnection, ",", True) & "," &
-                    "Beschreibung=" & clsGlobalFunctions.FormatValue(_Beschreibung, True, True) & "," &
-                    "ID_TimeLineTyp=" & clsGlobalFunctions.FormatValue(_ID_TimeLineTyp, False, True) & "," &
-                    "Bemerkung=" & clsGlobalFunctions.FormatValue(strBemerkung, True, True) & ",")
+            strSQL.Append("GUID_Ort=" & Standard.Components.clsGlobalFunctions.FormatGUID(_GUID_Ort, Application.Database.OLEDBConnection, ",", True) & "," &
+                    "Beschreibung=" & Standard.Components.clsGlobalFunctions.FormatValue(_Beschreibung, True, True) & "," &
+                    "ID_TimeLineTyp=" & Standard.Components.clsGlobalFunctions.FormatValue(_ID_TimeLineTyp, False, True) & "," &
+                    "Bemerkung=" & Standard.Components.clsGlobalFunctions.FormatValue(strBemerkung, True, True) & ",")
             strSQL.Append("Datum=" & strDatum &
-                    " WHERE GUID_GeometrieTimeLine=" & clsGlobalFunctions.FormatGUID(_GUID_GeometrieTimeLine, Application.Database.OLEDBConnection, ",", True))
+                    " WHERE GUID_GeometrieTimeLine=" & Standard.Components.clsGlobalFunctions.FormatGUID(_GUID_GeometrieTimeLine, Application.Database.OLEDBConnection, ",", True))
             Application.NetObjects.Query.InitQuery(strSQL.ToString)
         End If
 
         If Application.NetObjects.Query.ExecuteNonQuery > 0 Then
             'mit UPDATE-Funktion abschließen
             Select Case Application.Database.DBMS
-                Case Enums.eDBMS.Oracle
+                Case Enums.eDBMS.eOracle
                     ' The queued CLOB update runs only after the row exists, since it addresses
                     ' the row by GUID_GeometrieTimeLine.
                     Application.NetObjects.Functions.OracleUpdateCLOB_DoWork(Application.Database.OLEDBConnection, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction)
@@ -259,7 +259,7 @@ Public Class clsOrtTimeLineData
         Else
             'Felder löschen
             Select Case Application.Database.DBMS
-                Case Enums.eDBMS.Oracle
+                Case Enums.eDBMS.eOracle
                     ' On failure the queue is emptied, so the long remark is not applied during a
                     ' later save.
                     Application.NetObjects.Functions.OracleUpdateCLOB_Clear()
@@ -273,7 +273,7 @@ Public Class clsOrtTimeLineData
         If _GUID_GeometrieTimeLine.Trim = "" Then Exit Sub
 
         Application.NetObjects.Access.Execute(Application.Database.OLEDBConnection, "DELETE FROM tblGeometrieTimeLine WHERE GUID_GeometrieTimeLine=" &
-        clsGlobalFunctions.FormatGUID(_GUID_GeometrieTimeLine, Application.Database.OLEDBConnection, ",", True),
+        Standard.Components.clsGlobalFunctions.FormatGUID(_GUID_GeometrieTimeLine, Application.Database.OLEDBConnection, ",", True),
         Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction)
 
         ' Removing an entry also updates the change date of its location.

@@ -289,15 +289,15 @@ Public Class clsOrte
         Dim sSQL As New Text.StringBuilder
         Try
             Select Case Me.Application.Database.DBMS
-                Case eDBMS.Oracle
+                Case eDBMS.eOracle
                     sSQL.Append("SELECT GUID_Ort AS GUID_Ort ")
                     sSQL.Append(GetSQLPart(sWhereClause))
                     sSQL.Append(" AND ROWNUM < 2")
-                Case eDBMS.PostgreSQL
+                Case eDBMS.ePostGreSQL
                     sSQL.Append("SELECT GUID_Ort AS GUID_Ort ")
                     sSQL.Append(GetSQLPart(sWhereClause))
                     sSQL.Append(" LIMIT 1")
-                Case eDBMS.MSSQLCE4
+                Case eDBMS.eSQLServerCompact
                     sSQL.Append("SELECT TOP (1) GUID_Ort ")
                     sSQL.Append(GetSQLPart(sWhereClause))
                 Case Else
@@ -415,7 +415,7 @@ Public Class clsOrte
             Case eDatasetTyp.tblOrte
                 If Application.Database.OLEDBConnection IsNot Nothing Then
                     Select Case Application.NetObjects.Access.DBMS(Application.Database.OLEDBConnection)
-                        Case eDBMS.Access
+                        Case eDBMS.eAccess
                             JoinStart = "((((((((((((("
                             JoinEnd = ")"
                     End Select
@@ -446,7 +446,7 @@ Public Class clsOrte
             Case eDatasetTyp.tblOrte_Ortssuche
                 If Application.Database.OLEDBConnection IsNot Nothing Then
                     Select Case Application.NetObjects.Access.DBMS(Application.Database.OLEDBConnection)
-                        Case eDBMS.Access
+                        Case eDBMS.eAccess
                             JoinStart = "((((((((((((("
                             JoinEnd = ")"
                     End Select
@@ -478,7 +478,7 @@ Public Class clsOrte
             Case eDatasetTyp.tblOrte_Geometries
                 If Application.Database.OLEDBConnection IsNot Nothing Then
                     Select Case Application.NetObjects.Access.DBMS(Application.Database.OLEDBConnection)
-                        Case eDBMS.Access
+                        Case eDBMS.eAccess
                             JoinStart = ""
                     End Select
                 End If
@@ -492,7 +492,7 @@ Public Class clsOrte
         End Select
         If Application.Database.OLEDBConnection IsNot Nothing Then
             Select Case Application.NetObjects.Access.DBMS(Application.Database.OLEDBConnection)
-                Case eDBMS.Access
+                Case eDBMS.eAccess
                     sSQL.Replace("LEFT OUTER JOIN", "LEFT JOIN")
             End Select
         End If
@@ -523,9 +523,9 @@ Public Class clsOrte
                 sSQL.Append("SELECT ")
                 If _MaxItems > 0 Then
                     Select Case Application.NetObjects.Access.DBMS(Application.Database.OLEDBConnection)
-                        Case eDBMS.Access, eDBMS.MSSQLServer
+                        Case eDBMS.eAccess, eDBMS.eSQLServer
                             sSQL.Append("TOP " & _MaxItems & " ")
-                        Case eDBMS.MSSQLCE4
+                        Case eDBMS.eSQLServerCompact
                             sSQL.Append("TOP (" & _MaxItems & ") ")
                     End Select
                 End If
@@ -561,7 +561,7 @@ Public Class clsOrte
                 End If
                 If _OnlyFilteredItems Then
                     Select Case Application.Database.DBMS
-                        Case eDBMS.Access, eDBMS.MSSQLCE4
+                        Case eDBMS.eAccess, eDBMS.eSQLServerCompact
 
                         Case Else
                             sSQL.Append(" AND (GUID_Ort IN (SELECT GUID_Ort FROM " & Application.Database.FilterTableOrte & " WHERE Flag_Filter=1)) ")
@@ -569,9 +569,9 @@ Public Class clsOrte
                 End If
                 If _MaxItems > 0 Then
                     Select Case Application.NetObjects.Access.DBMS(Application.Database.OLEDBConnection)
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             sSQL.Append(" AND ROWNUM < " & _MaxItems + 1)
-                        Case eDBMS.PostgreSQL
+                        Case eDBMS.ePostGreSQL
                             sSQL.Append(" LIMIT " & _MaxItems)
                     End Select
                 End If
@@ -581,9 +581,9 @@ Public Class clsOrte
                 sSQL.Append("SELECT ")
                 If _MaxItems > 0 Then
                     Select Case Application.NetObjects.Access.DBMS(Application.Database.OLEDBConnection)
-                        Case eDBMS.Access, eDBMS.MSSQLServer
+                        Case eDBMS.eAccess, eDBMS.eSQLServer
                             sSQL.Append("TOP " & _MaxItems & " ")
-                        Case eDBMS.MSSQLCE4
+                        Case eDBMS.eSQLServerCompact
                             sSQL.Append("TOP (" & _MaxItems & ") ")
                     End Select
                 End If
@@ -622,7 +622,7 @@ Public Class clsOrte
                 End If
                 If _OnlyFilteredItems Then
                     Select Case Application.Database.DBMS
-                        Case eDBMS.Access, eDBMS.MSSQLCE4
+                        Case eDBMS.eAccess, eDBMS.eSQLServerCompact
 
                         Case Else
                             sSQL.Append(" AND (GUID_Ort IN (SELECT GUID_Ort FROM " & Application.Database.FilterTableOrte & " WHERE Flag_Filter=1)) ")
@@ -630,9 +630,9 @@ Public Class clsOrte
                 End If
                 If _MaxItems > 0 Then
                     Select Case Application.NetObjects.Access.DBMS(Application.Database.OLEDBConnection)
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             sSQL.Append(" AND ROWNUM < " & _MaxItems + 1)
-                        Case eDBMS.PostgreSQL
+                        Case eDBMS.ePostGreSQL
                             sSQL.Append(" LIMIT " & _MaxItems)
                     End Select
                 End If
@@ -641,9 +641,9 @@ Public Class clsOrte
                 sSQL.Append("SELECT ")
                 If _MaxItems > 0 Then
                     Select Case Application.NetObjects.Access.DBMS(Application.Database.OLEDBConnection)
-                        Case eDBMS.Access, eDBMS.MSSQLServer
+                        Case eDBMS.eAccess, eDBMS.eSQLServer
                             sSQL.Append("TOP " & _MaxItems & " ")
-                        Case eDBMS.MSSQLCE4
+                        Case eDBMS.eSQLServerCompact
                             sSQL.Append("TOP (" & _MaxItems & ") ")
                     End Select
                 End If
@@ -665,7 +665,7 @@ Public Class clsOrte
                 End If
                 If _OnlyFilteredItems Then
                     Select Case Application.Database.DBMS
-                        Case eDBMS.Access, eDBMS.MSSQLCE4
+                        Case eDBMS.eAccess, eDBMS.eSQLServerCompact
 
                         Case Else
                             sSQL.Append(" AND (GUID_Ort IN (SELECT GUID_Ort FROM " & Application.Database.FilterTableOrte & " WHERE Flag_Filter=1)) ")
@@ -673,23 +673,23 @@ Public Class clsOrte
                 End If
                 If _MaxItems > 0 Then
                     Select Case Application.NetObjects.Access.DBMS(Application.Database.OLEDBConnection)
-                        Case eDBMS.Oracle
+                        Case eDBMS.eOracle
                             sSQL.Append(" AND ROWNUM < " & _MaxItems + 1)
-                        Case eDBMS.PostgreSQL
+                        Case eDBMS.ePostGreSQL
                             sSQL.Append(" LIMIT " & _MaxItems)
                     End Select
                 End If
         End Select
         If Application.Database.OLEDBConnection IsNot Nothing Then
             Select Case Application.NetObjects.Access.DBMS(Application.Database.OLEDBConnection)
-                Case eDBMS.Access
+                Case eDBMS.eAccess
                     sSQL.Replace("LEFT OUTER JOIN", "LEFT JOIN")
             End Select
         End If
         _Dataset = Application.NetObjects.Access.GetDataSet(Me.Application.Database.OLEDBConnection, sSQL.ToString, Me.Application.Database.CommandTimeOut, False, Application.Database.OLEDBTransaction, True, 0)
 
-        Select Case clsGlobalFunctions.DBMS(Application.Database.OLEDBConnection)
-            Case eDBMS.Oracle, eDBMS.PostgreSQL
+        Select Case Standard.Components.clsGlobalFunctions.DBMS(Application.Database.OLEDBConnection)
+            Case eDBMS.eOracle, eDBMS.ePostGreSQL
                 Application.NetObjects.Functions.UpdateDataBaseFlagFields(_Dataset, "", aFlagFields)
         End Select
 

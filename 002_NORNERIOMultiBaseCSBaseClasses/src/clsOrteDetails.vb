@@ -43,7 +43,7 @@ Public Class clsOrteDetails
         Dim RightWord As String = ""
 
         Select Case Application.Database.DBMS
-            Case Enums.eDBMS.MDB_file
+            Case Enums.eDBMS.eAccess
                 ' With more than one join, Access needs the first join in brackets, so these
                 ' wrap it only for MDB files.
                 LeftWord = "("
@@ -66,7 +66,7 @@ Public Class clsOrteDetails
         End If
 
         Select Case Application.Database.DBMS
-            Case Enums.eDBMS.MDB_file
+            Case Enums.eDBMS.eAccess
                 'Statement muss anders lauten
                 SB.Replace("LEFT OUTER JOIN", "LEFT JOIN")
         End Select

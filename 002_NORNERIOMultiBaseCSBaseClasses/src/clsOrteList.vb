@@ -260,7 +260,7 @@ Public Class clsOrteList
 
       If _OnlyFilteredItems Then
         Select Case _App.Database.DBMS
-          Case eDBMS.access, eDBMS.mssql2008
+          Case eDBMS.eAccess, eDBMS.eSQLServer
             'wird am Server über View gefiltert;
           Case Else
             SQLWhere.Append(" AND " & _App.Database.FilterTableOrte & ".Flag_Filter=1")
@@ -458,15 +458,15 @@ Public Class clsOrteList
 
       Select Case Row("ID_Datentyp")
         Case 8 'Aufzählung
-          If DBMS = eDBMS.mssql Or DBMS = eDBMS.oracle Then Continue For
+          If DBMS = eDBMS.eSQLServer Or DBMS = eDBMS.eOracle Then Continue For
         Case 6 'bool
-          If DBMS = eDBMS.access Then Continue For
+          If DBMS = eDBMS.eAccess Then Continue For
         Case 0 'int
-          If DBMS = eDBMS.access Then Continue For
+          If DBMS = eDBMS.eAccess Then Continue For
         Case 2 'float
-          If DBMS = eDBMS.access Then Continue For
+          If DBMS = eDBMS.eAccess Then Continue For
         Case 1 'string
-          If DBMS = eDBMS.access Then Continue For
+          If DBMS = eDBMS.eAccess Then Continue For
       End Select
 
       Select Case Row("ID_Datentyp")
@@ -685,7 +685,7 @@ Public Class clsOrteList
     End If
 
     Select Case _App.Database.DBMS
-      Case eDBMS.access, eDBMS.mssql2008
+      Case eDBMS.eAccess, eDBMS.eSQLServer
         'wird am Server über View gefiltert;
       Case Else
         AddField("Flag_Filter", _App.Database.FilterTableOrte & ".Flag_Filter", "Filtermarkierung")
@@ -768,7 +768,7 @@ Public Class clsOrteList
     'bei Access müssen Left Joins entsprechend geklammert sein;
     If Not _App.Database.OLEDBConnection Is Nothing Then
       Select Case _App.NetObjects.Access.DBMS(_App.Database.OLEDBConnection)
-        Case eDBMS.access
+        Case eDBMS.eAccess
           LeftStart = "(((((((((((((((("
           LeftEnd = ")"
       End Select
@@ -799,13 +799,13 @@ Public Class clsOrteList
     SQL.Append(LeftEnd & "LEFT OUTER JOIN tblQualitaet ON tblGeometrie.ID_Qualitaet=tblQualitaet.ID_Qualitaet ")
 
     Select Case _App.Database.DBMS
-      Case eDBMS.mssql, eDBMS.oracle, eDBMS.sqlite, eDBMS.firebird
+      Case eDBMS.eSQLServer, eDBMS.eOracle, eDBMS.eSQLite, eDBMS.firebird
         If Not _App.Database.FilterTableOrte.Trim = "" Then SQL.Append("LEFT OUTER JOIN " & _App.Database.FilterTableOrte & " ON tblGeometrie.GUID_Ort=" & _App.Database.FilterTableOrte & ".GUID_Ort ")
     End Select
 
     If Not _App.Database.OLEDBConnection Is Nothing Then
       Select Case _App.NetObjects.Access.DBMS(_App.Database.OLEDBConnection)
-        Case eDBMS.access
+        Case eDBMS.eAccess
           SQL.Replace("LEFT OUTER JOIN", "LEFT JOIN")
       End Select
     End If
@@ -822,10 +822,10 @@ Public Class clsOrteList
     Dim SQLWERTBegrenzer As String = "'"
 
     Select Case _App.Database.DBMS
-      Case eDBMS.access, eDBMS.mssql2008
+      Case eDBMS.eAccess, eDBMS.eSQLServer
         SQLFELDBegrenzer = "["
         SQLWERTBegrenzer = "]"
-      Case eDBMS.oracle
+      Case eDBMS.eOracle
         SQLFELDBegrenzer = """"
         SQLWERTBegrenzer = """"
     End Select
@@ -885,9 +885,9 @@ Public Class clsOrteList
 
     If _MaxListCount > 0 Then
       Select Case _App.Database.DBMS
-        Case eDBMS.access, eDBMS.mssql
+        Case eDBMS.eAccess, eDBMS.eSQLServer
           SQL.Append("TOP " & _MaxListCount & " ")
-        Case eDBMS.mssql2008
+        Case eDBMS.eSQLServer
           SQL.Append("TOP (" & _MaxListCount & ") ")
       End Select
     End If
@@ -901,7 +901,7 @@ Public Class clsOrteList
 
     If _MaxListCount > 0 Then
       Select Case _App.Database.DBMS
-        Case eDBMS.oracle
+        Case eDBMS.eOracle
           'MAxListCount erst nach WHERE Definition in WhereClause packen;
           WhereClause.Append(" AND ROWNUM < " & _MaxListCount + 1)
       End Select
@@ -911,7 +911,7 @@ Public Class clsOrteList
     If Not _OrderClause.Trim = "" Then SQL.Append(" ORDER BY " & _OrderClause)
 
     Select Case _App.Database.DBMS
-      Case eDBMS.sqlite
+      Case eDBMS.eSQLite
         If _MaxListCount > 0 Then SQL.Append(" LIMIT " & _MaxListCount)
     End Select
 
@@ -925,7 +925,7 @@ Public Class clsOrteList
     _RecordsDataset = _Dataset.Tables(0).Rows.Count
 
     Select Case NORNERIO.Standard.Components.clsGlobalFunctions.DBMS(_App.Database.OLEDBConnection)
-      Case eDBMS.oracle
+      Case eDBMS.eOracle
 
         If Not _Dataset Is Nothing Then
           For i As Integer = 0 To LinkFieldArray.Count - 1
@@ -992,7 +992,7 @@ Public Class clsOrteList
 
       'Kenner für Umwandlung
       Select Case NORNERIO.Standard.Components.clsGlobalFunctions.DBMS(_App.Database.OLEDBConnection)
-        Case eDBMS.oracle
+        Case eDBMS.eOracle
 
           If Not _Dataset Is Nothing Then
             For i As Integer = 0 To LinkFieldArray.Count - 1
@@ -1008,7 +1008,7 @@ Public Class clsOrteList
 
     'die temporären Kennerfelder entfernen;
     Select Case NORNERIO.Standard.Components.clsGlobalFunctions.DBMS(_App.Database.OLEDBConnection)
-      Case eDBMS.oracle
+      Case eDBMS.eOracle
 
         If Not _Dataset Is Nothing Then
           For i As Integer = 0 To LinkFieldArray.Count - 1
@@ -1027,13 +1027,13 @@ Public Class clsOrteList
     WhereClause = " " & WhereClause & " "
 
     Select Case _App.Database.DBMS
-      Case eDBMS.access
-      Case eDBMS.mssql
+      Case eDBMS.eAccess
+      Case eDBMS.eSQLServer
         'für Sammel-Tabelle mit Flag_Filter-Feldbezeichnung "tblFilter" wird der Name der Geometrie-Tabelle dem Alias (tblFilter) vorangestellt;
         '[optimiert um die Suche ohne die Klammern, da in Listenabfragen auch in Klammern auftauchen können;
         WhereClause = Replace(WhereClause, " Flag_Filter_Ort ".ToLower, " [" & _App.Database.FilterTableOrte & "].Flag_Filter ", 1, -1, CompareMethod.Text)
         WhereClause = Replace(WhereClause, " Flag_Filter_Ort=".ToLower, " [" & _App.Database.FilterTableOrte & "].Flag_Filter=", 1, -1, CompareMethod.Text)
-      Case eDBMS.oracle, eDBMS.sqlite
+      Case eDBMS.eOracle, eDBMS.eSQLite
         WhereClause = Replace(WhereClause, " Flag_Filter_Ort ".ToLower, " " & _App.Database.FilterTableOrte & ".Flag_Filter ", 1, -1, CompareMethod.Text)
         WhereClause = Replace(WhereClause, " Flag_Filter_Ort=".ToLower, " " & _App.Database.FilterTableOrte & ".Flag_Filter=", 1, -1, CompareMethod.Text)
     End Select

@@ -302,7 +302,7 @@ Public Class clsOrtsDetail
         End Select
         RequestedMeassure = _Wert.Trim
         Select Case Application.Database.DBMS
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
                 Application.NetObjects.Functions.OracleUpdateCLOB_DoWork(Application.Database.OLEDBConnection, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction)
                 ' On Oracle, a value longer than 4000 characters goes into the statement cut to
                 ' 4000 characters, and the full text is queued as a CLOB update for this
@@ -347,7 +347,7 @@ Public Class clsOrtsDetail
         ' _HasChanges stays True, so the same changes can be stored again.
         If Not Application.NetObjects.Query.ExecuteNonQuery() > 0 Then
             Select Case Application.Database.DBMS
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
                     Application.NetObjects.Functions.OracleUpdateCLOB_Clear()
             End Select
             Return False
@@ -355,7 +355,7 @@ Public Class clsOrtsDetail
         _HasChanges = False
 
         Select Case Application.Database.DBMS
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
                 ' The queued CLOB update runs only after the main statement succeeded.
                 Application.NetObjects.Functions.OracleUpdateCLOB_DoWork(Application.Database.OLEDBConnection, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction)
         End Select

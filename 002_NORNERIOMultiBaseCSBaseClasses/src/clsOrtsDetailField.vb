@@ -77,7 +77,7 @@ Public Class clsOrtsDetailField
                                             & "WHERE ID_Zusatzinfo=" & _ID_Zusatzinfo & " " _
                                             & "ORDER BY Wert"
 
-                                Case eDBMS.ePostgres
+                                Case eDBMS.ePostGreSQL
                                     strSQL = "SELECT DISTINCT(Wert) AS ""ID"",(Wert) AS ""Wert"" " _
                                             & "FROM tblGeometrieDetails " _
                                             & "WHERE ID_Zusatzinfo=" & _ID_Zusatzinfo & " " _
@@ -114,7 +114,7 @@ Public Class clsOrtsDetailField
                                             & "ID_Zusatzinfo=" & _ID_Zusatzinfo & " " _
                                             & "ORDER BY Wert"
 
-                                Case eDBMS.ePostgres
+                                Case eDBMS.ePostGreSQL
                                     strSQL = "SELECT ID_Referenz AS ""ID"",Wert AS ""Wert"" " _
                                             & "FROM tblGeometrieReferenzen " _
                                             & "WHERE Flag_Visible=1 AND " _
@@ -214,7 +214,7 @@ Public Class clsOrtsDetailField
         If _ID_Zusatzinfo = 0 Then
             Select Case Me.Application.Database.DBMS
                 ' UPPER on both sides makes the match case-insensitive on these systems.
-                Case eDBMS.ePostgres, eDBMS.eOracle
+                Case eDBMS.ePostGreSQL, eDBMS.eOracle
                     _ID_Zusatzinfo = NZ(Me.Application.NetObjects.Access.DLookup(Me.Application.Database.OLEDBConnection, "ID_Zusatzinfo", "tblGeometrieZusatzinfo", "UPPER(Kriterium) LIKE UPPER('" & Replace(Me.Kriterium, "'", "''") & "')", Me.Application.Database.CommandTimeOut, Me.Application.Database.OLEDBTransaction, True), 0)
                 Case Else
                     _ID_Zusatzinfo = NZ(Me.Application.NetObjects.Access.DLookup(Me.Application.Database.OLEDBConnection, "ID_Zusatzinfo", "tblGeometrieZusatzinfo", "Kriterium LIKE '" & Replace(Me.Kriterium, "'", "''") & "'", Me.Application.Database.CommandTimeOut, Me.Application.Database.OLEDBTransaction, True), 0)

@@ -500,7 +500,7 @@ Public Class clsOrtsDetails
         ' Only for SQL Server is the first join wrapped in parentheses. For other systems both
         ' strings stay empty.
         Select Case _App.Database.DBMS
-            Case eDBMS.DBMS_SQLSERVER
+            Case eDBMS.eSQLServer
                 ans_left = "("
                 ans_right = ")"
         End Select
@@ -540,7 +540,7 @@ Public Class clsOrtsDetails
         ReplaceAsStatements(SQLCode, _App.Database.OLEDBConnection)
 
         Select Case _App.Database.DBMS
-            Case eDBMS.DBMS_SQLSERVER
+            Case eDBMS.eSQLServer
                 SQLCode.Replace("LEFT OUTER JOIN", "LEFT JOIN")
         End Select
 

@@ -582,7 +582,7 @@ Public Class clsRangeList
             If WhereClause.Length > 0 Then
                 WhereClause.Append(",")
             End If
-            WhereClause.Append(clsGlobalFunctions.FormatGUID(GUID_Daten, Application.Database.OLEDBConnection, ",", True))
+            WhereClause.Append(Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Daten, Application.Database.OLEDBConnection, ",", True))
 
             ' A query runs when the last GUID is reached or the clause has grown past
             ' MaxQueryLength. The length is checked after appending, so a clause can exceed
@@ -676,14 +676,14 @@ Public Class clsRangeList
             nXProjected = 0
             nYProjected = 0
 
-            ID_Art = clsGlobalFunctions.NZ(oRow.Item("ID_Art"), 0)
-            ID_Art_NichtKartiert = clsGlobalFunctions.NZ(oRow.Item("ID_Art_NichtKartiert"), 0)
-            ID_Art_Negativnachweis = clsGlobalFunctions.NZ(oRow.Item("ID_Art_Negativnachweis"), 0)
-            ID_TaxaStatus = clsGlobalFunctions.NZ(oRow.Item("ID_TaxaStatus"), 0)
-            ID_Parent = clsGlobalFunctions.NZ(oRow.Item("ID_Parent"), 0)
+            ID_Art = Standard.Components.clsGlobalFunctions.NZ(oRow.Item("ID_Art"), 0)
+            ID_Art_NichtKartiert = Standard.Components.clsGlobalFunctions.NZ(oRow.Item("ID_Art_NichtKartiert"), 0)
+            ID_Art_Negativnachweis = Standard.Components.clsGlobalFunctions.NZ(oRow.Item("ID_Art_Negativnachweis"), 0)
+            ID_TaxaStatus = Standard.Components.clsGlobalFunctions.NZ(oRow.Item("ID_TaxaStatus"), 0)
+            ID_Parent = Standard.Components.clsGlobalFunctions.NZ(oRow.Item("ID_Parent"), 0)
 
-            nXProjected = clsGlobalFunctions.DBValueToDouble(oRow.Item("xWGS84"))
-            nYProjected = clsGlobalFunctions.DBValueToDouble(oRow.Item("yWGS84"))
+            nXProjected = Standard.Components.clsGlobalFunctions.DBValueToDouble(oRow.Item("xWGS84"))
+            nYProjected = Standard.Components.clsGlobalFunctions.DBValueToDouble(oRow.Item("yWGS84"))
             sKeyRasterArten = ""
 
             RasterValue = 0
@@ -696,8 +696,8 @@ Public Class clsRangeList
 
                 If Application.NetObjects.Functions.IsNegativNachweis(ID_Art) Then
 
-                    ID_TaxaStatus = clsGlobalFunctions.NZ(oRow.Item("ID_TaxaStatus_Negativ"), 0)
-                    ID_Parent = clsGlobalFunctions.NZ(oRow.Item("ID_Parent_Negativ"), 0)
+                    ID_TaxaStatus = Standard.Components.clsGlobalFunctions.NZ(oRow.Item("ID_TaxaStatus_Negativ"), 0)
+                    ID_Parent = Standard.Components.clsGlobalFunctions.NZ(oRow.Item("ID_Parent_Negativ"), 0)
 
                     ' With JoinSynonyme, a row whose status is 2 is filed under ID_Parent. Its
                     ' counts then merge with those of that taxon.
@@ -712,8 +712,8 @@ Public Class clsRangeList
                 Else
 
                     If Application.NetObjects.Functions.IsNichtKartiert(ID_Art) Then
-                        ID_TaxaStatus = clsGlobalFunctions.NZ(oRow.Item("ID_TaxaStatus_NichtKartiert"), 0)
-                        ID_Parent = clsGlobalFunctions.NZ(oRow.Item("ID_Parent_NichtKartiert"), 0)
+                        ID_TaxaStatus = Standard.Components.clsGlobalFunctions.NZ(oRow.Item("ID_TaxaStatus_NichtKartiert"), 0)
+                        ID_Parent = Standard.Components.clsGlobalFunctions.NZ(oRow.Item("ID_Parent_NichtKartiert"), 0)
 
                         If ID_TaxaStatus = 2 AndAlso JoinSynonyme Then
                             sKeyRasterArten = "NK:" & ID_Parent
@@ -726,12 +726,12 @@ Public Class clsRangeList
                     Else
 
                         If Application.NetObjects.Functions(ID_Art) Then
-                            sKeyRasterArten = "D:" & clsGlobalFunctions.NZ(oRow.Item("DummyArt"), "")
+                            sKeyRasterArten = "D:" & Standard.Components.clsGlobalFunctions.NZ(oRow.Item("DummyArt"), "")
                             ID_Art = ID_Art
                         Else
 
-                            ID_TaxaStatus = clsGlobalFunctions.NZ(oRow.Item("ID_TaxaStatus"), 0)
-                            ID_Parent = clsGlobalFunctions.NZ(oRow.Item("ID_Parent"), 0)
+                            ID_TaxaStatus = Standard.Components.clsGlobalFunctions.NZ(oRow.Item("ID_TaxaStatus"), 0)
+                            ID_Parent = Standard.Components.clsGlobalFunctions.NZ(oRow.Item("ID_Parent"), 0)
                             If ID_TaxaStatus = 2 AndAlso JoinSynonyme Then
                                 ' The key is a String, so the integer becomes its decimal
                                 ' text. SortedList orders keys as strings, so "10" comes
@@ -852,7 +852,7 @@ Public Class clsRangeList
                 oRangeListItem.Anzahl += 1
 
                 Datum = ""
-                If Not clsGlobalFunctions.NZ(oRow.Item("Datum"), "").ToString = "" Then
+                If Not Standard.Components.clsGlobalFunctions.NZ(oRow.Item("Datum"), "").ToString = "" Then
                     dtmDatum = CType(oRow.Item("Datum"), DateTime)
                     Datum = dtmDatum.ToString("dd.MM.yyyy")
                 End If
@@ -863,23 +863,23 @@ Public Class clsRangeList
 
                     If Not oRow.Item("Datum") Is DBNull.Value Then
 
-                        dtmDatum = CType(clsGlobalFunctions.NZ(oRow.Item("Datum"), ""), DateTime)
+                        dtmDatum = CType(Standard.Components.clsGlobalFunctions.NZ(oRow.Item("Datum"), ""), DateTime)
 
                         'Letzter Fund
                         If oRangeListItem.LetzterFund_Datum Is Nothing Then
-                            oRangeListItem.LetzterFund_Datum = clsGlobalFunctions.NZ(oRow.Item("Datum"), "")
+                            oRangeListItem.LetzterFund_Datum = Standard.Components.clsGlobalFunctions.NZ(oRow.Item("Datum"), "")
                         ElseIf dtmDatum > oRangeListItem.LetzterFund_Datum Then
-                            oRangeListItem.LetzterFund_Datum = clsGlobalFunctions.NZ(oRow.Item("Datum"), "")
+                            oRangeListItem.LetzterFund_Datum = Standard.Components.clsGlobalFunctions.NZ(oRow.Item("Datum"), "")
                         End If
 
                     End If
-                    Jahr = Year(CType(clsGlobalFunctions.NZ(oRow.Item("Datum"), ""), DateTime))
+                    Jahr = Year(CType(Standard.Components.clsGlobalFunctions.NZ(oRow.Item("Datum"), ""), DateTime))
                 End If
 
                 ' The Jahr column is used only when the row has no date. Rows with neither
                 ' keep year 0.
                 If Jahr = 0 Then
-                    Jahr = clsGlobalFunctions.NZ(oRow.Item("Jahr"), 0)
+                    Jahr = Standard.Components.clsGlobalFunctions.NZ(oRow.Item("Jahr"), 0)
                 End If
 
                 If Jahr > 0 Then
@@ -915,7 +915,7 @@ Public Class clsRangeList
                     _JahrMax = Jahr
                 End If
 
-                ID_Reproduktion = clsGlobalFunctions.NZ(oRow.Item("ID_Reproduktion"), 0)
+                ID_Reproduktion = Standard.Components.clsGlobalFunctions.NZ(oRow.Item("ID_Reproduktion"), 0)
                 If ID_Reproduktion > 0 Then
                     ' Reproduction IDs are kept distinct per cell; the highest-ranked one is
                     ' resolved when the table is built.

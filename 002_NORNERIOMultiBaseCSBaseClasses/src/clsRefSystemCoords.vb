@@ -83,14 +83,14 @@ Public Class clsRefSystemCoords
             If DoWork_Beobachtungen = False Then Return 0
 
             Select Case Application.Database.DBMS
-                Case Enums.eDBMS.Oracle, Enums.eDBMS.MySQL
+                Case Enums.eDBMS.eOracle, Enums.eDBMS.eMySQL
                     If Not WhereClause_Beobachtungen.Trim = "" Then
                         ' Same selection as in Work_Daten but without the extent filter.
                         Return CInt(clsGlobalFunctions.NZ(Application.NetObjects.Access.DCount(Application.Database.OLEDBConnection, "*", "tblDaten LEFT OUTER JOIN tblDatenGeometrie ON tblDaten.GUID_Daten=tblDatenGeometrie.GUID_Daten AND tblDatenGeometrie.EPSG=" & EPSG, "tblDatenGeometrie.GUID_Daten IS NULL AND (tblDaten.xWGS84 <> 0 OR tblDaten.yWGS84 <> 0) AND (" & WhereClause_Beobachtungen & ")", 300, Application.Database.OLEDBTransaction, True), 0))
                     Else
                         Return CInt(clsGlobalFunctions.NZ(Application.NetObjects.Access.DCount(Application.Database.OLEDBConnection, "*", "tblDaten LEFT OUTER JOIN tblDatenGeometrie ON tblDaten.GUID_Daten=tblDatenGeometrie.GUID_Daten AND tblDatenGeometrie.EPSG=" & EPSG, "tblDatenGeometrie.GUID_Daten IS NULL AND (tblDaten.xWGS84 <> 0 OR tblDaten.yWGS84 <> 0)", 300, Application.Database.OLEDBTransaction, True), 0))
                     End If
-                Case Enums.eDBMS.SQLServer
+                Case Enums.eDBMS.eSQLServer
                     If Not WhereClause_Beobachtungen.Trim = "" Then
                         Return CInt(clsGlobalFunctions.NZ(Application.NetObjects.Access.DCount(Application.Database.OLEDBConnection, "*", "tblDaten LEFT OUTER JOIN tblDatenGeometrie ON tblDaten.GUID_Daten=tblDatenGeometrie.GUID_Daten AND tblDatenGeometrie.EPSG=" & EPSG, "tblDatenGeometrie.GUID_Daten IS NULL AND (tblDaten.xWGS84 <> 0 OR tblDaten.yWGS84 <> 0) AND NOT tblDaten.xWGS84 IS NULL AND NOT tblDaten.yWGS84 IS NULL AND (" & WhereClause_Beobachtungen & ")", 300, Application.Database.OLEDBTransaction, True), 0))
                     Else
@@ -115,13 +115,13 @@ Public Class clsRefSystemCoords
             If DoWork_Orte = False Then Return 0
 
             Select Case Application.Database.DBMS
-                Case Enums.eDBMS.Oracle, Enums.eDBMS.MySQL
+                Case Enums.eDBMS.eOracle, Enums.eDBMS.eMySQL
                     If Not WhereClause_Orte.Trim = "" Then
                         Return CInt(clsGlobalFunctions.NZ(Application.NetObjects.Access.DCount(Application.Database.OLEDBConnection, "*", "tblGeometrie LEFT OUTER JOIN tblGeometrieGeometrie ON tblGeometrie.GUID_Ort=tblGeometrieGeometrie.GUID_Ort AND tblGeometrieGeometrie.EPSG=" & EPSG, "tblGeometrieGeometrie.GUID_Ort IS NULL AND (tblGeometrie.xWGS84 <> 0 OR tblGeometrie.yWGS84 <> 0) AND Flag_Deleted=0 AND (" & WhereClause_Orte & ")", 300, Application.Database.OLEDBTransaction, True), 0))
                     Else
                         Return CInt(clsGlobalFunctions.NZ(Application.NetObjects.Access.DCount(Application.Database.OLEDBConnection, "*", "tblGeometrie LEFT OUTER JOIN tblGeometrieGeometrie ON tblGeometrie.GUID_Ort=tblGeometrieGeometrie.GUID_Ort AND tblGeometrieGeometrie.EPSG=" & EPSG, "tblGeometrieGeometrie.GUID_Ort IS NULL AND (tblGeometrie.xWGS84 <> 0 OR tblGeometrie.yWGS84 <> 0) AND Flag_Deleted=0", 300, Application.Database.OLEDBTransaction, True), 0))
                     End If
-                Case Enums.eDBMS.SQLServer
+                Case Enums.eDBMS.eSQLServer
                     If Not WhereClause_Orte.Trim = "" Then
                         Return CInt(clsGlobalFunctions.NZ(Application.NetObjects.Access.DCount(Application.Database.OLEDBConnection, "*", "tblGeometrie LEFT OUTER JOIN tblGeometrieGeometrie ON tblGeometrie.GUID_Ort=tblGeometrieGeometrie.GUID_Ort AND tblGeometrieGeometrie.EPSG=" & EPSG, "tblGeometrieGeometrie.GUID_Ort IS NULL AND (tblGeometrie.xWGS84 <> 0 OR tblGeometrie.yWGS84 <> 0) AND NOT tblGeometrie.xWGS84 IS NULL AND NOT tblGeometrie.yWGS84 IS NULL AND Flag_Deleted=0 AND (" & WhereClause_Orte & ")", 300, Application.Database.OLEDBTransaction, True), 0))
                     Else
@@ -182,7 +182,7 @@ Public Class clsRefSystemCoords
 
         If Application.Database.OLEDBConnection Is Nothing Then Return False
         Select Case Application.Database.DBMS
-            Case Enums.eDBMS.SQLServer, Enums.eDBMS.Oracle, Enums.eDBMS.MySQL
+            Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eOracle, Enums.eDBMS.eMySQL
             Case Else
                 Return True
         End Select
@@ -333,7 +333,7 @@ Public Class clsRefSystemCoords
 
             Select Case Application.NetObjects.Access.DBMS(Application.Database.OLEDBConnection)
 
-                Case Enums.eDBMS.Oracle
+                Case Enums.eDBMS.eOracle
                     strSQL.Clear()
                     strSQL.Append("SELECT * FROM ")
                     strSQL.Append("(SELECT xWGS84 AS xWGS84, yWGS84 AS yWGS84, GUID_Daten AS GUID_Daten, ID_Herausgabegenauigkeit AS ID_Herausgabegenauigkeit, ID_Art AS ID_Art, ")
@@ -351,7 +351,7 @@ Public Class clsRefSystemCoords
                     ' sorts only those. Reuse of equal positions still works within the batch.
                     strSQL.Append("WHERE ROWNUM < 5001 ORDER BY xWGS84, yWGS84")
 
-                Case Enums.eDBMS.MySQL
+                Case Enums.eDBMS.eMySQL
                     strSQL.Clear()
                     strSQL.Append("SELECT * FROM ")
                     strSQL.Append("(SELECT xWGS84 AS xWGS84, yWGS84 AS yWGS84, GUID_Daten AS GUID_Daten, ID_Herausgabegenauigkeit AS ID_Herausgabegenauigkeit, ID_Art AS ID_Art, ")
@@ -362,7 +362,7 @@ Public Class clsRefSystemCoords
                     strSQL.Append(") ")
                     strSQL.Append("ORDER BY xWGS84, yWGS84 LIMIT 5000")
 
-                Case Enums.eDBMS.SQLServerCompact
+                Case Enums.eDBMS.eSQLServerCompact
                     strSQL.Clear()
                     strSQL.Append("SELECT * FROM (SELECT TOP (5000) xWGS84 AS xWGS84, yWGS84 AS yWGS84, GUID_Daten AS GUID_Daten, ID_Herausgabegenauigkeit AS ID_Herausgabegenauigkeit, ID_Art AS ID_Art, ")
                     strSQL.Append("ID_Toleranz AS ID_Toleranz FROM tblDaten WHERE ")
@@ -372,7 +372,7 @@ Public Class clsRefSystemCoords
                     strSQL.Append(") A ")
                     strSQL.Append("ORDER BY A.xWGS84, A.yWGS84")
 
-                Case Enums.eDBMS.SQLServer
+                Case Enums.eDBMS.eSQLServer
                     strSQL.Clear()
                     strSQL.Append("SELECT * FROM (SELECT TOP 5000 xWGS84 AS xWGS84, yWGS84 AS yWGS84, GUID_Daten AS GUID_Daten, ID_Herausgabegenauigkeit AS ID_Herausgabegenauigkeit, ID_Art AS ID_Art, ")
                     strSQL.Append("ID_Toleranz AS ID_Toleranz FROM tblDaten WHERE ")
@@ -531,11 +531,11 @@ Public Class clsRefSystemCoords
                     lngCount = lngCount + 1
 
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.SQLServer
+                        Case Enums.eDBMS.eSQLServer
                             lngMaxDatasets = 5
-                        Case Enums.eDBMS.Oracle
+                        Case Enums.eDBMS.eOracle
                             lngMaxDatasets = 1
-                        Case Enums.eDBMS.MySQL
+                        Case Enums.eDBMS.eMySQL
                             lngMaxDatasets = 1
                     End Select
 
@@ -702,7 +702,7 @@ Public Class clsRefSystemCoords
 
             Select Case Application.NetObjects.Access.DBMS(Application.Database.OLEDBConnection)
 
-                Case Enums.eDBMS.Oracle
+                Case Enums.eDBMS.eOracle
                     strSQL.Clear()
                     strSQL.Append("SELECT * FROM (")
                     strSQL.Append("SELECT GUID_Ort AS GUID_Ort,WKB AS WKB,xWGS84 AS xWGS84,yWGS84 AS yWGS84,Geometrietyp AS Geometrietyp FROM tblGeometrie WHERE Flag_Deleted=0 AND NOT GUID_Ort IN ")
@@ -711,7 +711,7 @@ Public Class clsRefSystemCoords
                     strSQL.Append("ORDER BY ID_Ort) ")
                     strSQL.Append("WHERE ROWNUM < 5001")
 
-                Case Enums.eDBMS.MySQL
+                Case Enums.eDBMS.eMySQL
                     strSQL.Clear()
                     strSQL.Append("SELECT * FROM (")
                     strSQL.Append("SELECT GUID_Ort AS GUID_Ort,WKB AS WKB,xWGS84 AS xWGS84,yWGS84 AS yWGS84,Geometrietyp AS Geometrietyp FROM tblGeometrie WHERE Flag_Deleted=0 AND NOT GUID_Ort IN ")
@@ -720,7 +720,7 @@ Public Class clsRefSystemCoords
                     strSQL.Append("ORDER BY ID_Ort) ")
                     strSQL.Append(" LIMIT 5000")
 
-                Case Enums.eDBMS.SQLServerCompact
+                Case Enums.eDBMS.eSQLServerCompact
                     strSQL.Clear()
                     strSQL.Append("SELECT TOP (5000) GUID_Ort AS GUID_Ort,WKB AS WKB,xWGS84 AS xWGS84,yWGS84 AS yWGS84,Geometrietyp AS Geometrietyp ")
                     strSQL.Append("FROM tblGeometrie WHERE Flag_Deleted=0 AND NOT GUID_Ort IN ")
@@ -728,7 +728,7 @@ Public Class clsRefSystemCoords
                     strSQL.Append("AND xWGS84 BETWEEN " & objExtent.MinX.ToString.Replace(",", ".") & " AND " & objExtent.MaxX.ToString.Replace(",", ".") & " AND yWGS84 BETWEEN " & objExtent.MinY.ToString.Replace(",", ".") & " AND " & objExtent.MaxY.ToString.Replace(",", ".") & " ")
                     strSQL.Append("ORDER BY ID_Ort")
 
-                Case Enums.eDBMS.SQLServer
+                Case Enums.eDBMS.eSQLServer
                     strSQL.Clear()
                     strSQL.Append("SELECT TOP 5000 GUID_Ort AS GUID_Ort,WKB AS WKB,xWGS84 AS xWGS84,yWGS84 AS yWGS84,Geometrietyp AS Geometrietyp ")
                     strSQL.Append("FROM tblGeometrie WHERE Flag_Deleted=0 AND NOT GUID_Ort IN ")

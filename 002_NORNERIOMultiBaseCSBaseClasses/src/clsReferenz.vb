@@ -1490,7 +1490,7 @@ UPLOAD:
         Application.ResetSumIDVersion()
         ' On SQL CE no check is done at all, and the call always reports success.
         Select Case Access.DBMS(Connection)
-            Case eDBMS.eSQLCE
+            Case eDBMS.eSQLServerCompact
                 Return True
         End Select
 
@@ -1532,7 +1532,7 @@ UPLOAD:
             End If
 
             Select Case Access.DBMS(Connection)
-                Case eDBMS.eSQLCE
+                Case eDBMS.eSQLServerCompact
                     If _Tables.Table(i).IsExcludeReferenzOnSDF = True Then
                         Continue For
                     End If
@@ -1933,7 +1933,7 @@ UPLOAD:
             End If
 
             Select Case Access.DBMS(Connection)
-                Case eDBMS.eSQLCE
+                Case eDBMS.eSQLServerCompact
                     If _Tables.Table(i).IsExcludeReferenzOnSDF = True Then
                         Continue For
                     End If

@@ -186,7 +186,7 @@ Public Class clsReferenzDataBase
 
         Dim oTables As New clsTables
 
-        intVersion = clsGlobalFunctions.NZ(Application.NetObjects.Access.DLookup(Connection, "Version", "tblVersion", "ID=1"), 0)
+        intVersion = Standard.Components.clsGlobalFunctions.NZ(Application.NetObjects.Access.DLookup(Connection, "Version", "tblVersion", "ID=1"), 0)
 
         ' A stored version equal to or above TableVersion means no upgrade, but DoDatenpflege
         ' still runs. A missing or NULL version reads as 0, so any positive TableVersion asks
@@ -231,7 +231,7 @@ Public Class clsReferenzDataBase
         If Not Application.NetObjects.Access.ExistTable(Connection, "tblVersion") Then
             IsNewDataBase = True
         Else
-            OldTableVersion = clsGlobalFunctions.NZ(Application.NetObjects.Access.ExecuteScalar(_Cnn, "SELECT Version FROM tblVersion WHERE ID=1"), 0)
+            OldTableVersion = Standard.Components.clsGlobalFunctions.NZ(Application.NetObjects.Access.ExecuteScalar(_Cnn, "SELECT Version FROM tblVersion WHERE ID=1"), 0)
         End If
 
         oProgress = New Standard.Components.Forms.frmProgress(False)
@@ -264,7 +264,7 @@ Public Class clsReferenzDataBase
         ' One-time data change for databases stored below version 333. New databases start at
         ' 0, so they get it too.
         If OldTableVersion < 333 Then
-            Application.NetObjects.Access.Execute(Connection, "UPDATE tblArten SET Flag_DownloadQuery=" & clsGlobalFunctions.FormatBoolean(True, Connection) & " WHERE ID_Gruppe=42 AND ID_Artentyp >= 140", Transaction)
+            Application.NetObjects.Access.Execute(Connection, "UPDATE tblArten SET Flag_DownloadQuery=" & Standard.Components.clsGlobalFunctions.FormatBoolean(True, Connection) & " WHERE ID_Gruppe=42 AND ID_Artentyp >= 140", Transaction)
         End If
 
         ' The version row is written only after every step has succeeded. A run that fails
@@ -352,7 +352,7 @@ Public Class clsReferenzDataBase
                         ' on SQL Server. Other systems keep the defaults they already have.
                         Select Case Application.NetObjects.Access.DBMS(Connection)
 
-                            Case eDBMS.SQLServer2005, eDBMS.SQLServer2008, eDBMS.SQLServer2016
+                            Case eDBMS.eSQLServer, eDBMS.eSQLServer, eDBMS.eSQLServer
 
                                 strDefaultValue = oField.DefaultValue.Trim
 
@@ -436,7 +436,7 @@ Public Class clsReferenzDataBase
 
                             ' DBMS_UNKOWN marks an entry that applies to every database
                             ' system.
-                            If (oDeletedObject.DBMS = eDBMS.DBMS_UNKOWN) Or (oDeletedObject.DBMS = Application.NetObjects.Access.DBMS(_Cnn)) Then
+                            If (oDeletedObject.DBMS = eDBMS.eUnbekannt) Or (oDeletedObject.DBMS = Application.NetObjects.Access.DBMS(_Cnn)) Then
 
                                 If Application.NetObjects.Access.ExistTable(_Cnn, oDeletedObject.Name, _Trans) Then
 
@@ -461,7 +461,7 @@ Public Class clsReferenzDataBase
 
                         Case clsDeletedObject.eType.Field
 
-                            If (oDeletedObject.DBMS = eDBMS.DBMS_UNKOWN) Or (oDeletedObject.DBMS = Application.NetObjects.Access.DBMS(_Cnn)) Then
+                            If (oDeletedObject.DBMS = eDBMS.eUnbekannt) Or (oDeletedObject.DBMS = Application.NetObjects.Access.DBMS(_Cnn)) Then
 
                                 If Application.NetObjects.Access.ExistTable(_Cnn, oDeletedObject.TableName, _Trans) Then
 
@@ -474,7 +474,7 @@ Public Class clsReferenzDataBase
                             End If
                         Case clsDeletedObject.eType.Index
 
-                            If (oDeletedObject.DBMS = eDBMS.DBMS_UNKOWN) Or (oDeletedObject.DBMS = Application.NetObjects.Access.DBMS(_Cnn)) Then
+                            If (oDeletedObject.DBMS = eDBMS.eUnbekannt) Or (oDeletedObject.DBMS = Application.NetObjects.Access.DBMS(_Cnn)) Then
 
                                 Select Case Application.NetObjects.Access.DBMS(_Cnn)
 
@@ -482,7 +482,7 @@ Public Class clsReferenzDataBase
                                     ' field. If none is found, the generated index name is
                                     ' tried in upper case, the form Oracle stores unquoted
                                     ' names in.
-                                    Case eDBMS.Oracle9, eDBMS.Oracle10, eDBMS.Oracle11
+                                    Case eDBMS.eOracle, eDBMS.eOracle, eDBMS.eOracle
 
                                         strTest = Application.NetObjects.Access.ExistIndex(_Cnn, oDeletedObject.TableName, oDeletedObject.Name, 0, _Trans, False)
 
@@ -497,7 +497,7 @@ Public Class clsReferenzDataBase
 
                                     ' On PostgreSQL the index is looked up only through the
                                     ' generated name.
-                                    Case eDBMS.PostgreSQL9x
+                                    Case eDBMS.ePostGreSQL
 
                                         strTest = clsFunctions.GetIndexName(oDeletedObject.TableName, oDeletedObject.Name).Trim.ToUpper
                                         If Application.NetObjects.Access.ExistIndexByName(_Cnn, oDeletedObject.TableName, strTest, 0, _Trans) Then
@@ -593,10 +593,10 @@ Public Class clsReferenzDataBase
 
                 Select Case Application.NetObjects.Access.DBMS(Connection)
 
-                    Case eDBMS.MS_Access_2010, eDBMS.MS_Access_2007, eDBMS.Access_2000_2003, eDBMS.SQLCompact2
+                    Case eDBMS.eAccess, eDBMS.eAccess, eDBMS.eAccess, eDBMS.eSQLServerCompact
                         If oField.ExcludeIndexOnAccess Then Continue For
 
-                    Case eDBMS.Oracle9, eDBMS.Oracle10, eDBMS.Oracle11
+                    Case eDBMS.eOracle, eDBMS.eOracle, eDBMS.eOracle
                         If oField.ExcludeIndexOnOracle Then Continue For
                 End Select
 
@@ -644,7 +644,7 @@ Public Class clsReferenzDataBase
                     ' An existing geometry index is not recreated. On Oracle12 it is rebuilt
                     ' in place instead.
                     If oField.FieldSQLType.Trim.ToLower = "#geometry#".ToLower Then
-                        If Application.NetObjects.Access.DBMS(Connection) = eDBMS.Oracle12 Then
+                        If Application.NetObjects.Access.DBMS(Connection) = eDBMS.eOracle Then
                             Application.NetObjects.Access.Execute(Connection, "ALTER INDEX " & strIndexName & " REBUILD")
                         End If
                     End If

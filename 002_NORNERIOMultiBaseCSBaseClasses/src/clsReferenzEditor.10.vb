@@ -55,7 +55,7 @@ Partial Public Class clsReferenzEditor
         Select Case Application.Database.DBMS
             ' Postgres and SQLite compare both sides in upper case, so the match ignores case
             ' there. Other DBMS use the column's own comparison rules.
-            Case eDBMS.Postgres, eDBMS.SQlite
+            Case eDBMS.ePostGreSQL, eDBMS.eSQLite
                 If Art_Deutsch.Trim <> "" Then
                     ' Rows flagged deleted or listed as replaced in tblDeletedArten do not count
                     ' as existing.

@@ -67,7 +67,7 @@ Partial Public Class clsReferenzEditor
                                                                     "WHERE " & List_Table.TableName & ".Flag_Deleted IS NULL OR " & List_Table.TableName & ".Flag_Deleted=0", 0, False, Nothing, False, 0)
             Case clsTables.eTables.tblReferenzFlaechen
                 Select Case Application.NetObjects.Access.DBMS(DataBase.Connection)
-                    Case Enums.eDBMS.SQLServerNET
+                    Case Enums.eDBMS.eSQLServer
                         ' WKTText, a shortened text copy of WKT, exists only on SQL Server. Other
                         ' DBMS return no WKTText column.
                         _DataSet = Application.NetObjects.Access.GetDataSet(DataBase.Connection,
@@ -292,7 +292,7 @@ Partial Public Class clsReferenzEditor
                             oSQL_Fields.Append(oDC.ColumnName)
                             If oSQL_Values.Length > 0 Then oSQL_Values.Append(",")
                             Select Case Application.NetObjects.Access.DBMS(DataBase.Connection)
-                                Case Enums.eDBMS.SQLServerCE, Enums.eDBMS.SQLServerNET, Enums.eDBMS.SQLServerOLE
+                                Case Enums.eDBMS.eSQLServerCompact, Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServer
                                     ' On SQL Server, Unicode columns get the N prefix. Quotes are
                                     ' doubled in all cases, so l'eau becomes 'l''eau'.
                                     If clsFunctions.IsUnicodeField(List_Table.TableName, oDC.ColumnName) = True Then
@@ -388,7 +388,7 @@ Partial Public Class clsReferenzEditor
                     Else
                         ' Text is trimmed, and an empty value is inserted as '' rather than NULL.
                         Select Case Application.NetObjects.Access.DBMS(DataBase.Connection)
-                            Case Enums.eDBMS.SQLServerCE, Enums.eDBMS.SQLServerNET, Enums.eDBMS.SQLServerOLE
+                            Case Enums.eDBMS.eSQLServerCompact, Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServer
                                 If clsFunctions.IsUnicodeField(List_Table.TableName, oDC.ColumnName) = True Then
                                     oSQL_Values.Append("N'" & Item_GetValue(oDC.ColumnName).Trim.Replace("'", "''") & "'")
                                 Else

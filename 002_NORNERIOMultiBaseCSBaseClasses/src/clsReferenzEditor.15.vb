@@ -48,7 +48,7 @@ Partial Public Class clsReferenzEditor
                         l_SQL.Append(l_column.ColumnName & "=")
                         'Achtung DBMS angleichen
                         Select Case Me.Application.NetObjects.Access.DBMS(DataBase.Connection)
-                            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLServerMDF, NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLServerCE, NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLServerServer
+                            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServerCompact, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                                 If clsFunctions.IsUnicodeField(List_Table.TableName, l_column.ColumnName) Then
                                     l_SQL.Append("N'" & Item_GetValue(l_column.ColumnName).Trim.Replace("'", "''") & "'")
                                 Else
@@ -145,7 +145,7 @@ Partial Public Class clsReferenzEditor
                     Else
                         'Text
                         Select Case Me.Application.NetObjects.Access.DBMS(DataBase.Connection)
-                            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLServerMDF, NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLServerCE, NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLServerServer
+                            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServerCompact, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                                 If clsFunctions.IsUnicodeField(List_Table.TableName, l_column.ColumnName) Then
                                     l_SQL.Append("N'" & Item_GetValue(l_column.ColumnName).Trim.Replace("'", "''") & "'")
                                 Else

@@ -716,7 +716,7 @@ Partial Public Class clsReferenzEditor
                                 ' Postgre and Oracle compare LIKE case-sensitively, so both sides
                                 ' are upper-cased there to match the other databases.
                                 Select Case Application.Database.DBMS
-                                    Case Enums.eDBMS.Postgre, Enums.eDBMS.Oracle
+                                    Case Enums.eDBMS.ePostGreSQL, Enums.eDBMS.eOracle
                                         strSQL.Append("WHERE UPPER(SystemCode) LIKE UPPER('" & oArtNodeData_Old.SystemCode.Replace("'", "''") & "%')")
                                     Case Else
                                         strSQL.Append("WHERE SystemCode LIKE '" & oArtNodeData_Old.SystemCode.Replace("'", "''") & "%'")
@@ -841,7 +841,7 @@ Partial Public Class clsReferenzEditor
                     ' The lookup uses the snapshot taken before the import. On Postgre and Oracle
                     ' the subsystem name is matched ignoring case.
                     Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.Postgre, Enums.eDBMS.Oracle
+                        Case Enums.eDBMS.ePostGreSQL, Enums.eDBMS.eOracle
                             ID_ArtenIDMapping = NZ(Application.NetObjects.Access.DLookup(oDataSet_tblArtenIDMapping, "ID_ArtenIDMapping", "ID_Art=" & intID_Art & " AND UPPER(SubSystem)=UPPER('" & SubSystem.Replace("'", "''") & "')"), 0)
                         Case Else
                             ID_ArtenIDMapping = NZ(Application.NetObjects.Access.DLookup(oDataSet_tblArtenIDMapping, "ID_ArtenIDMapping", "ID_Art=" & intID_Art & " AND SubSystem='" & SubSystem.Replace("'", "''") & "'"), 0)

@@ -80,7 +80,7 @@ Partial Public Class clsReferenzEditor
         ' becomes O''B.
         Dim sSystemCode As String = SystemCode.Replace("'", "''")
 
-        Application.NetObjects.Access.CreateDatabase(FileName, eDBMS.Access, "")
+        Application.NetObjects.Access.CreateDatabase(FileName, eDBMS.eAccess, "")
 
         Dim oConnection As OleDbConnection = CType(Application.NetObjects.Access.ConnectDataBase_File(FileName, "", False, False), OleDbConnection)
 
@@ -280,7 +280,7 @@ Partial Public Class clsReferenzEditor
 
         ' The loop runs one past ohne_Angabe, so the value after it is included while
         ' ohne_Angabe itself is skipped.
-        For i As Integer = eBundeslaender.Baden_Württemberg To eBundeslaender.ohne_Angabe + 1
+        For i As Integer = eBundeslaender.Baden_Wuerttemberg To eBundeslaender.ohne_Angabe + 1
             If i = eBundeslaender.ohne_Angabe Then
                 Continue For
             End If

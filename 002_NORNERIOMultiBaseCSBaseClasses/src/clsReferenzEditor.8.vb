@@ -429,9 +429,9 @@ Partial Public Class clsReferenzEditor
         SQLString.Append("UPDATE tblArtenMemos SET BemerkungTaxonomie='', Erscheinung='', BiologieOekologie='', VerbreitungHerkunft='', Flag_Sync=0 ")
         SQLString.Append("WHERE ")
         Select Case Application.NetObjects.Access.DBMS(DataBase.Connection)
-            Case eDBMS.Oracle
+            Case eDBMS.eOracle
                 SQLString.Append("ID_Art=" & ID_Art_Synonym & " AND (BemerkungTaxonomie <> '' OR Erscheinung <> '' OR BiologieOekologie <> '' OR VerbreitungHerkunft <> '')")
-            Case eDBMS.Access
+            Case eDBMS.eAccess
                 SQLString.Append("ID_Art=" & ID_Art_Synonym & " AND (BemerkungTaxonomie <> '' OR Erscheinung <> '' OR BiologieOekologie <> '' OR VerbreitungHerkunft <> '')")
             Case Else
                 ' Columns are cast to varchar(MAX) here because large-text types such as SQL

@@ -309,7 +309,7 @@ Partial Public Class clsReferenzEditor
             ' On SQL Server, Unicode columns need the N prefix to keep non-ANSI characters. Text
             ' is trimmed and single quotes are doubled in every branch.
             Select Case Application.NetObjects.Access.DBMS(DataBase.Connection)
-              Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLServer, NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLServerCE, NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLServerExpress
+              Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServerCompact, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                 If NORNERIO.MultiBaseCS.Tables.clsFunctions.IsUnicodeField(Arten_Table(Table).TableName, oColumn.ColumnName) Then
                   sbValues.Append("N'" & Arten_GetValue(Table, oColumn.ColumnName, ID_Bundesland).Trim.Replace("'", "''") & "'")
                 Else
@@ -416,7 +416,7 @@ Partial Public Class clsReferenzEditor
             End If
           Else
             Select Case Application.NetObjects.Access.DBMS(DataBase.Connection)
-              Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLServer, NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLServerCE, NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLServerExpress
+              Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServerCompact, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                 If NORNERIO.MultiBaseCS.Tables.clsFunctions.IsUnicodeField(Arten_Table(Table).TableName, oColumn.ColumnName) Then
                   sbSet.Append("N'" & Arten_GetValue(Table, oColumn.ColumnName, ID_Bundesland).Trim.Replace("'", "''") & "'")
                 Else

@@ -78,7 +78,7 @@ Partial Public Class clsReferenzEditor
             For Each row As DataRow In dsGruppen.Tables(0).Rows
                 ' Dictionary.Add throws ArgumentException on a repeated key. NULL IDs all map to
                 ' 0, so two such rows also collide.
-                dicGruppen.Add(CInt(clsGlobalFunctions.NZ(row("ID_ArtenDetailGruppe"), 0)), CStr(clsGlobalFunctions.NZ(row("ArtenDetailGruppe"), "")))
+                dicGruppen.Add(CInt(Standard.Components.clsGlobalFunctions.NZ(row("ID_ArtenDetailGruppe"), 0)), CStr(Standard.Components.clsGlobalFunctions.NZ(row("ArtenDetailGruppe"), "")))
             Next
             Return dicGruppen
         End Get

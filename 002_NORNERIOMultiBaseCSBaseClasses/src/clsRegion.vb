@@ -846,7 +846,7 @@ Public Class clsRegion
 		End If
 
 
-		Return clsGlobalFunctions.CanEditRegion(_App, GUID_Region, GUID_User, CanEditText)
+		Return Standard.Components.clsGlobalFunctions.CanEditRegion(_App, GUID_Region, GUID_User, CanEditText)
 
 
 	End Function
@@ -859,7 +859,7 @@ Public Class clsRegion
 		End If
 
 
-		Return clsGlobalFunctions.CanDeleteRegion(_App, GUID_Region, GUID_User, CanDeleteText)
+		Return Standard.Components.clsGlobalFunctions.CanDeleteRegion(_App, GUID_Region, GUID_User, CanDeleteText)
 
 
 	End Function
@@ -889,7 +889,7 @@ Public Class clsRegion
 		If GUID_Equal(_GUID_Region, "{B877B9FE-96F0-418F-8913-5F29EF85C2CB}") Then
 
 			Select Case _App.Database.DBMS
-				Case eDBMS.MySQL, eDBMS.PostgreSQL
+				Case eDBMS.eMySQL, eDBMS.ePostGreSQL
 					'-- 1. Alle Elemente ohne Parent (ein vorhanden ist)
 					'-- 2. Alle Elemente ohne Parent 
 
@@ -933,7 +933,7 @@ Public Class clsRegion
 		For Each rwOrte As Data.DataRow In dsOrte.Tables(0).Rows
 
 			Select Case _App.Database.DBMS
-				Case eDBMS.MySQL, eDBMS.PostgreSQL
+				Case eDBMS.eMySQL, eDBMS.ePostGreSQL
 					'-- nu tun...
 				Case Else
 					' The LEFT JOIN query also returns children of the main root, because that

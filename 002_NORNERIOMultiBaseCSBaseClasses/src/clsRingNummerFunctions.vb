@@ -145,7 +145,7 @@ Public Class clsRingNummerFunctions
                                              _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction) > 0 Then
 
 
-                Return clsGlobalFunctions.NZ(_App.NetObjects.Access.ExecuteScalar(_App.Database.OLEDBConnection, _
+                Return Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.ExecuteScalar(_App.Database.OLEDBConnection, _
                                                   "SELECT Ringnummer AS Ringnummer FROM tblDaten WHERE ID_AddIn=" & _
                                                   ID_AddIn & _
                                                   " AND GUID_Daten=(SELECT GUID_Daten FROM tblRingnummerHistory WHERE Ringnummer='" & Ringnummer.Replace("'", "''") & "')", _
@@ -244,7 +244,7 @@ Public Class clsRingNummerFunctions
                     If sZentrale.Trim <> "" Then
                         Select Case Me._App.Database.DBMS
 
-                            Case eDBMS.Access
+                            Case eDBMS.eAccess
                                 'Update Zentrale with empty strings only
                                 If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, _
                                                                  "*", _
@@ -306,7 +306,7 @@ Public Class clsRingNummerFunctions
             ' The centre is taken from the number as returned by GetValidDatabaseRingnummer.
             If sWhereClause_Zentrale.Trim = "" Then
                 Select Case _App.Database.DBMS
-                    Case eDBMS.Access
+                    Case eDBMS.eAccess
                         sWhereClause_Zentrale = "Zentrale = ''"
                     Case Else
                         sWhereClause_Zentrale = "(Zentrale IS NULL OR Zentrale = '')"
@@ -322,7 +322,7 @@ Public Class clsRingNummerFunctions
                 If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, _
                                                  "*", _
                                                  "tblDaten", _
-                                                 "Ringnummer='" & Ringnummer.Replace("'", "''") & "' AND " & sWhereClause_Zentrale & " AND Datum=" & clsGlobalFunctions.FormatDate(Datum, _App.Database.OLEDBConnection, False, False) & " AND GUID_Ort=" & clsGlobalFunctions.FormatGUID(GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND GUID_Beobachter=" & clsGlobalFunctions.FormatGUID(GUID_Beobachter, _App.Database.OLEDBConnection, ",", True) & " AND ID_Art=" & ID_Art & " AND ID_AddIn=" & ID_AddIn, _
+                                                 "Ringnummer='" & Ringnummer.Replace("'", "''") & "' AND " & sWhereClause_Zentrale & " AND Datum=" & Standard.Components.clsGlobalFunctions.FormatDate(Datum, _App.Database.OLEDBConnection, False, False) & " AND GUID_Ort=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND GUID_Beobachter=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Beobachter, _App.Database.OLEDBConnection, ",", True) & " AND ID_Art=" & ID_Art & " AND ID_AddIn=" & ID_AddIn, _
                                                  _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction) > 0 Then
                     Return True
                 End If
@@ -330,7 +330,7 @@ Public Class clsRingNummerFunctions
                 If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, _
                                                  "*", _
                                                  "tblDaten", _
-                                                 "Ringnummer='" & Ringnummer.Replace("'", "''") & "' AND " & sWhereClause_Zentrale & " AND Datum=" & clsGlobalFunctions.FormatDate(Datum, _App.Database.OLEDBConnection, False, False) & " AND GUID_Ort=" & clsGlobalFunctions.FormatGUID(GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND GUID_Beobachter=" & clsGlobalFunctions.FormatGUID(GUID_Beobachter, _App.Database.OLEDBConnection, ",", True) & " AND ID_Art=" & ID_Art & " AND GUID_Daten <> " & clsGlobalFunctions.FormatGUID(GUID_Daten, _App.Database.OLEDBConnection, ",", True) & " AND ID_AddIn=" & ID_AddIn, _
+                                                 "Ringnummer='" & Ringnummer.Replace("'", "''") & "' AND " & sWhereClause_Zentrale & " AND Datum=" & Standard.Components.clsGlobalFunctions.FormatDate(Datum, _App.Database.OLEDBConnection, False, False) & " AND GUID_Ort=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND GUID_Beobachter=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Beobachter, _App.Database.OLEDBConnection, ",", True) & " AND ID_Art=" & ID_Art & " AND GUID_Daten <> " & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Daten, _App.Database.OLEDBConnection, ",", True) & " AND ID_AddIn=" & ID_AddIn, _
                                                  _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction) > 0 Then
                     Return True
                 End If
@@ -401,7 +401,7 @@ Public Class clsRingNummerFunctions
 
             Select Case _App.Database.DBMS
 
-                Case eDBMS.Access
+                Case eDBMS.eAccess
                     If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, _
                                                      "*", _
                                                      "tblDaten", _
@@ -482,7 +482,7 @@ Public Class clsRingNummerFunctions
             If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, _
                                              "*", _
                                              "tblDaten", _
-                                             "Ringnummer='" & Ringnummer.Replace("'", "''") & "' AND ID_AddIn=" & ID_AddIn & " AND Flag_Beringung IN (1,-1) AND Datum <=" & clsGlobalFunctions.FormatDate(Datum.Value, _App.Database.OLEDBConnection, False, False), _
+                                             "Ringnummer='" & Ringnummer.Replace("'", "''") & "' AND ID_AddIn=" & ID_AddIn & " AND Flag_Beringung IN (1,-1) AND Datum <=" & Standard.Components.clsGlobalFunctions.FormatDate(Datum.Value, _App.Database.OLEDBConnection, False, False), _
                                              _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction) > 0 Then
                 Return True
             End If
@@ -515,11 +515,11 @@ Public Class clsRingNummerFunctions
             'Check if the Date is not greater that the Beringung-Date
             Select Case _App.Database.DBMS
 
-                Case eDBMS.Access
+                Case eDBMS.eAccess
                     If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, _
                                                      "*", _
                                                      "tblDaten", _
-                                                     "Ringnummer='" & Ringnummer.Replace("'", "''") & "' AND ID_AddIn=" & ID_AddIn & " AND Flag_Beringung=0 AND Datum <" & clsGlobalFunctions.FormatDate(Datum.Value, _App.Database.OLEDBConnection, False, False), _
+                                                     "Ringnummer='" & Ringnummer.Replace("'", "''") & "' AND ID_AddIn=" & ID_AddIn & " AND Flag_Beringung=0 AND Datum <" & Standard.Components.clsGlobalFunctions.FormatDate(Datum.Value, _App.Database.OLEDBConnection, False, False), _
                                                      _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction) > 0 Then
                         Return False
                     End If
@@ -528,7 +528,7 @@ Public Class clsRingNummerFunctions
                     If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, _
                                                      "*", _
                                                      "tblDaten", _
-                                                     "Ringnummer='" & Ringnummer.Replace("'", "''") & "' AND ID_AddIn=" & ID_AddIn & " AND (Flag_Beringung=0 OR Flag_Beringung IS NULL) AND Datum <" & clsGlobalFunctions.FormatDate(Datum.Value, _App.Database.OLEDBConnection, False, False), _
+                                                     "Ringnummer='" & Ringnummer.Replace("'", "''") & "' AND ID_AddIn=" & ID_AddIn & " AND (Flag_Beringung=0 OR Flag_Beringung IS NULL) AND Datum <" & Standard.Components.clsGlobalFunctions.FormatDate(Datum.Value, _App.Database.OLEDBConnection, False, False), _
                                                      _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction) > 0 Then
                         Return False
                     End If
@@ -589,7 +589,7 @@ Public Class clsRingNummerFunctions
 
             ' The subquery must find exactly one ringing record. A ringing without a
             ' tblDatenZusatz row reads as 0.
-            Dim iGeschlecht_Beringung As Integer = clsGlobalFunctions.NZ(_App.NetObjects.Access.ExecuteScalar(_App.Database.OLEDBConnection, _
+            Dim iGeschlecht_Beringung As Integer = Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.ExecuteScalar(_App.Database.OLEDBConnection, _
                                                        "SELECT ID_Geschlecht AS ID_Geschlecht FROM tblDatenZusatz WHERE GUID_Daten=(SELECT GUID_Daten FROM tblDaten WHERE Ringnummer='" & Ringnummer.Replace("'", "''") & "' AND ID_AddIn=" & ID_AddIn & " AND Flag_Beringung IN (1,-1))", _
                                                        _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction), 0)
 
@@ -799,7 +799,7 @@ Public Class clsRingNummerFunctions
             'Jet-engine needs brackets around the joins
             If _App.Database.OLEDBConnection IsNot Nothing Then
                 Select Case Me._App.NetObjects.Access.DBMS(_App.Database.OLEDBConnection)
-                    Case eDBMS.JetEngine
+                    Case eDBMS.eAccess
                         sKlammerAuf = "("
                         sKlammerZu = ")"
                 End Select
@@ -830,7 +830,7 @@ Public Class clsRingNummerFunctions
             sbSQL.Append("ORDER BY Ringnummer,Flag_Beringung DESC,Datum")
 
             Select Case _App.NetObjects.Access.DBMS(_App.Database.OLEDBConnection)
-                Case eDBMS.JetEngine
+                Case eDBMS.eAccess
                     sbSQL.Replace("LEFT OUTER JOIN", "LEFT JOIN")
             End Select
 
@@ -900,25 +900,25 @@ Public Class clsRingNummerFunctions
                 ' Numbers are compared trimmed and upper-cased, so "ab123 " and "AB123" fall into
                 ' the same group. Rows with a blank number are skipped before anything else, so
                 ' they get no tblDatenZusatz row and add no site to slOrte.
-                sRingnummer = clsGlobalFunctions.NZ(dRow("Ringnummer"), "").ToString.Trim.ToUpper
+                sRingnummer = Standard.Components.clsGlobalFunctions.NZ(dRow("Ringnummer"), "").ToString.Trim.ToUpper
                 If sRingnummer = "" Then Continue For
 
-                sGUID_Daten = clsGlobalFunctions.NZ(dRow("GUID_Daten"), "").ToString
-                bBeringung = clsGlobalFunctions.NZ(dRow("Flag_Beringung"), 0)
+                sGUID_Daten = Standard.Components.clsGlobalFunctions.NZ(dRow("GUID_Daten"), "").ToString
+                bBeringung = Standard.Components.clsGlobalFunctions.NZ(dRow("Flag_Beringung"), 0)
                 ' Datum must not be NULL. Converting DBNull to Date? throws, and the Catch then
                 ' ends the whole run with the exception in LastQueryError.
                 dtDatum = CType(dRow("Datum"), Date?)
-                dLongitude = clsGlobalFunctions.NZ(dRow("xWGS84_Ort"), 0)
-                dLatitude = clsGlobalFunctions.NZ(dRow("yWGS84_Ort"), 0)
+                dLongitude = Standard.Components.clsGlobalFunctions.NZ(dRow("xWGS84_Ort"), 0)
+                dLatitude = Standard.Components.clsGlobalFunctions.NZ(dRow("yWGS84_Ort"), 0)
 
                 'If current ortdata <> location of observation store the ort-guid to update the ortdata later
-                If dLongitude <> clsGlobalFunctions.NZ(dRow("xWGS84"), 0) _
-                   Or dLatitude <> clsGlobalFunctions.NZ(dRow("yWGS84"), 0) _
+                If dLongitude <> Standard.Components.clsGlobalFunctions.NZ(dRow("xWGS84"), 0) _
+                   Or dLatitude <> Standard.Components.clsGlobalFunctions.NZ(dRow("yWGS84"), 0) _
                 Then
                     ' The same site can be added once per record, so UpdateOrtsdaten may run
                     ' several times for one GUID. A site without a tblGeometrie row reads as 0,0
                     ' and is added whenever the record itself carries coordinates.
-                    slOrte.Add(clsGlobalFunctions.NZ(dRow("GUID_Ort"), "").ToString)
+                    slOrte.Add(Standard.Components.clsGlobalFunctions.NZ(dRow("GUID_Ort"), "").ToString)
                 End If
 
                 'New Ringnummer (Note first record must always be the beringung)
@@ -953,15 +953,15 @@ Public Class clsRingNummerFunctions
                     dtGeburtszeitpunkt = Nothing
 
                     If bBeringung Then
-                        dtBeringungsdatum = CDate(clsGlobalFunctions.NZ(dRow("Datum"), Nothing))
+                        dtBeringungsdatum = CDate(Standard.Components.clsGlobalFunctions.NZ(dRow("Datum"), Nothing))
                         ' If the ringing date equals the minimum Date in this text form, the row
                         ' is skipped without being written. bBeringungFound then stays False, so
                         ' every later record of this number takes the zero branch.
                         If dtBeringungsdatum.ToString = "01.01.0001 00:00:00" Then Continue For
 
-                        iArt = clsGlobalFunctions.NZ(dRow("ID_Art"), 0)
-                        iAlter = clsGlobalFunctions.NZ(dRow("ID_Alter"), 0)
-                        sGeburt = clsGlobalFunctions.NZ(dRow("Geburt"), "")
+                        iArt = Standard.Components.clsGlobalFunctions.NZ(dRow("ID_Art"), 0)
+                        iAlter = Standard.Components.clsGlobalFunctions.NZ(dRow("ID_Alter"), 0)
+                        sGeburt = Standard.Components.clsGlobalFunctions.NZ(dRow("Geburt"), "")
                         ' The birth date is only derived when species, date and age class are all
                         ' known. Otherwise Lebensalter stays "000000" for the ringing.
                         If iArt > 0 And dtBeringungsdatum.HasValue And iAlter > 0 Then
@@ -1070,7 +1070,7 @@ Public Class clsRingNummerFunctions
                 ' A missing birth date is written as the unquoted SQL literal NULL instead of a
                 ' formatted date.
                 If IsDate(dtGeburtszeitpunkt) Then
-                    sGeburtsdatum = clsGlobalFunctions.FormatDate(dtGeburtszeitpunkt, _App.Database.OLEDBConnection, False, False)
+                    sGeburtsdatum = Standard.Components.clsGlobalFunctions.FormatDate(dtGeburtszeitpunkt, _App.Database.OLEDBConnection, False, False)
                 Else
                     sGeburtsdatum = "NULL"
                 End If
@@ -1080,26 +1080,26 @@ Public Class clsRingNummerFunctions
                 ' INSERT; otherwise the row of this GUID_Daten is updated. Both set
                 ' Flag_BatBaseDataValid=1, which takes the record out of what
                 ' UpdateZusatzDataNonValid picks up.
-                If clsGlobalFunctions.NZ(dRow("GUID_Daten_DatenZusatz"), "").ToString.Trim = "" Then
+                If Standard.Components.clsGlobalFunctions.NZ(dRow("GUID_Daten_DatenZusatz"), "").ToString.Trim = "" Then
                     sbSQL.Append("INSERT INTO tblDatenZusatz (")
                     sbSQL.Append("GUID_Daten,")
                     sbSQL.Append("Zeitdifferenz,Tagesdifferenz,Flugstrecke,Flugrichtung,")
                     sbSQL.Append("wwZeitdifferenz,wwTagesdifferenz,wwFlugstrecke,wwFlugrichtung,")
                     sbSQL.Append("Geburt,Lebensalter,Flag_BatBaseDataValid")
                     sbSQL.Append(") VALUES (")
-                    sbSQL.Append(clsGlobalFunctions.FormatGUID(sGUID_Daten, _App.Database.OLEDBConnection, ",", True) & ",")
-                    sbSQL.Append(clsGlobalFunctions.FormatValue(sZeitdifferenz, True, True, "") & "," & clsGlobalFunctions.FormatValue(iTagesdifferenz, False, False, "") & "," & clsGlobalFunctions.FormatValue(dFlugstrecke, False, False, "") & "," & clsGlobalFunctions.FormatValue(sFlugrichtung, True, True, "") & ",")
-                    sbSQL.Append(clsGlobalFunctions.FormatValue(swwZeitdifferenz, True, True, "") & "," & clsGlobalFunctions.FormatValue(iwwTagesdifferenz, False, False, "") & "," & clsGlobalFunctions.FormatValue(dwwFlugstrecke, False, False, "") & "," & clsGlobalFunctions.FormatValue(swwFlugrichtung, True, True, "") & ",")
-                    sbSQL.Append(sGeburtsdatum & "," & clsGlobalFunctions.FormatValue(sLebensalter, True, True, "") & ",1")
+                    sbSQL.Append(Standard.Components.clsGlobalFunctions.FormatGUID(sGUID_Daten, _App.Database.OLEDBConnection, ",", True) & ",")
+                    sbSQL.Append(Standard.Components.clsGlobalFunctions.FormatValue(sZeitdifferenz, True, True, "") & "," & Standard.Components.clsGlobalFunctions.FormatValue(iTagesdifferenz, False, False, "") & "," & Standard.Components.clsGlobalFunctions.FormatValue(dFlugstrecke, False, False, "") & "," & Standard.Components.clsGlobalFunctions.FormatValue(sFlugrichtung, True, True, "") & ",")
+                    sbSQL.Append(Standard.Components.clsGlobalFunctions.FormatValue(swwZeitdifferenz, True, True, "") & "," & Standard.Components.clsGlobalFunctions.FormatValue(iwwTagesdifferenz, False, False, "") & "," & Standard.Components.clsGlobalFunctions.FormatValue(dwwFlugstrecke, False, False, "") & "," & Standard.Components.clsGlobalFunctions.FormatValue(swwFlugrichtung, True, True, "") & ",")
+                    sbSQL.Append(sGeburtsdatum & "," & Standard.Components.clsGlobalFunctions.FormatValue(sLebensalter, True, True, "") & ",1")
                     sbSQL.Append(")")
 
                     oQuery.InitQuery(sbSQL.ToString)
                 Else
                     sbSQL.Append("UPDATE tblDatenZusatz SET ")
-                    sbSQL.Append("Zeitdifferenz=" & clsGlobalFunctions.FormatValue(sZeitdifferenz, True, True, "") & ",Tagesdifferenz=" & clsGlobalFunctions.FormatValue(iTagesdifferenz, False, False, "") & ",Flugstrecke=" & clsGlobalFunctions.FormatValue(dFlugstrecke, False, False, "") & ",Flugrichtung=" & clsGlobalFunctions.FormatValue(sFlugrichtung, True, True, "") & ",")
-                    sbSQL.Append("wwZeitdifferenz=" & clsGlobalFunctions.FormatValue(swwZeitdifferenz, True, True, "") & ",wwTagesdifferenz=" & clsGlobalFunctions.FormatValue(iwwTagesdifferenz, False, False, "") & ",wwFlugstrecke=" & clsGlobalFunctions.FormatValue(dwwFlugstrecke, False, False, "") & ",wwFlugrichtung=" & clsGlobalFunctions.FormatValue(swwFlugrichtung, True, True, "") & ",")
-                    sbSQL.Append("Geburt=" & sGeburtsdatum & ",Lebensalter=" & clsGlobalFunctions.FormatValue(sLebensalter, True, True, "") & ",Flag_BatBaseDataValid=1")
-                    sbSQL.Append(" WHERE GUID_Daten=" & clsGlobalFunctions.FormatGUID(sGUID_Daten, _App.Database.OLEDBConnection, ",", True))
+                    sbSQL.Append("Zeitdifferenz=" & Standard.Components.clsGlobalFunctions.FormatValue(sZeitdifferenz, True, True, "") & ",Tagesdifferenz=" & Standard.Components.clsGlobalFunctions.FormatValue(iTagesdifferenz, False, False, "") & ",Flugstrecke=" & Standard.Components.clsGlobalFunctions.FormatValue(dFlugstrecke, False, False, "") & ",Flugrichtung=" & Standard.Components.clsGlobalFunctions.FormatValue(sFlugrichtung, True, True, "") & ",")
+                    sbSQL.Append("wwZeitdifferenz=" & Standard.Components.clsGlobalFunctions.FormatValue(swwZeitdifferenz, True, True, "") & ",wwTagesdifferenz=" & Standard.Components.clsGlobalFunctions.FormatValue(iwwTagesdifferenz, False, False, "") & ",wwFlugstrecke=" & Standard.Components.clsGlobalFunctions.FormatValue(dwwFlugstrecke, False, False, "") & ",wwFlugrichtung=" & Standard.Components.clsGlobalFunctions.FormatValue(swwFlugrichtung, True, True, "") & ",")
+                    sbSQL.Append("Geburt=" & sGeburtsdatum & ",Lebensalter=" & Standard.Components.clsGlobalFunctions.FormatValue(sLebensalter, True, True, "") & ",Flag_BatBaseDataValid=1")
+                    sbSQL.Append(" WHERE GUID_Daten=" & Standard.Components.clsGlobalFunctions.FormatGUID(sGUID_Daten, _App.Database.OLEDBConnection, ",", True))
 
                     oQuery.InitQuery(sbSQL.ToString)
                 End If

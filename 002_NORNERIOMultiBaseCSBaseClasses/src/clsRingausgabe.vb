@@ -355,7 +355,7 @@ Public Class clsRingausgabe
 
         Dim myBemerkung As String = _Bemerkung.Trim
         Select Case _App.Database.DBMS
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
                 _App.NetObjects.Functions.OracleUpdateCLOB_DoWork(_App.Database.OLEDBConnection, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
                 ' For Oracle only, a longer note is handed in full to OracleUpdateCLOB_Add for
                 ' this GUID, and the statement itself carries just the first 4000 characters.
@@ -404,7 +404,7 @@ Public Class clsRingausgabe
             ' OracleUpdateCLOB_DoWork runs here only after the statement changed a row;
             ' otherwise OracleUpdateCLOB_Clear is called instead.
             Select Case _App.Database.DBMS
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
                     _App.NetObjects.Functions.OracleUpdateCLOB_DoWork(_App.Database.OLEDBConnection, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
             End Select
 
@@ -416,7 +416,7 @@ Public Class clsRingausgabe
             Store = True
         Else
             Select Case _App.Database.DBMS
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
                     _App.NetObjects.Functions.OracleUpdateCLOB_Clear()
             End Select
             Store = False

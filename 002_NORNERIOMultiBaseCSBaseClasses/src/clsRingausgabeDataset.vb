@@ -61,7 +61,7 @@ Public Class clsRingausgabeDataset
         If _App.Database.OLEDBConnection IsNot Nothing Then
             Dim dbms As NORNERIO.Standard.BaseClasses.Enums.eDBMS = _App.NetObjects.Access.DBMS(_App.Database.OLEDBConnection)
             Select Case dbms
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MySQL
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eMySQL
                     'Bei MySQL steht in der FROM Klausel kein LEFT OUTER JOIN
                     strSQL.Replace("LEFT OUTER JOIN", "LEFT JOIN")
                 Case Else
@@ -86,7 +86,7 @@ Public Class clsRingausgabeDataset
         If _App.Database.OLEDBConnection IsNot Nothing Then
             Dim dbms As NORNERIO.Standard.BaseClasses.Enums.eDBMS = _App.NetObjects.Access.DBMS(_App.Database.OLEDBConnection)
             Select Case dbms
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
                     If sField.Length > 29 Then
                         Return sField.Substring(0, 28) & "_"
                     End If

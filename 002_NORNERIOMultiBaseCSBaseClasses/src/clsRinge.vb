@@ -129,11 +129,11 @@ Public Class clsRinge
     ''' <value>GUID der Ringserie</value>
     Public Property GUID_Ringserie() As String
         Get
-            GUID_Ringserie = clsGlobalFunctions.FormatGUID_Std(_GUID_Ringserie)
+            GUID_Ringserie = Standard.Components.clsGlobalFunctions.FormatGUID_Std(_GUID_Ringserie)
         End Get
         Set(ByVal Value As String)
-            If Not clsGlobalFunctions.GUID_Equal(Value, GUID_Ringserie) Then
-                _GUID_Ringserie = clsGlobalFunctions.FormatGUID_Std(Value)
+            If Not Standard.Components.clsGlobalFunctions.GUID_Equal(Value, GUID_Ringserie) Then
+                _GUID_Ringserie = Standard.Components.clsGlobalFunctions.FormatGUID_Std(Value)
                 Call Reset()
             End If
         End Set
@@ -144,11 +144,11 @@ Public Class clsRinge
     ''' <value>GUID des Beobachters</value>
     Public Property GUID_Beobachter() As String
         Get
-            GUID_Beobachter = clsGlobalFunctions.FormatGUID_Std(_GUID_Beobachter)
+            GUID_Beobachter = Standard.Components.clsGlobalFunctions.FormatGUID_Std(_GUID_Beobachter)
         End Get
         Set(ByVal Value As String)
-            If Not clsGlobalFunctions.GUID_Equal(Value, GUID_Beobachter) Then
-                _GUID_Beobachter = clsGlobalFunctions.FormatGUID_Std(Value)
+            If Not Standard.Components.clsGlobalFunctions.GUID_Equal(Value, GUID_Beobachter) Then
+                _GUID_Beobachter = Standard.Components.clsGlobalFunctions.FormatGUID_Std(Value)
                 Call Reset()
             End If
         End Set
@@ -160,7 +160,7 @@ Public Class clsRinge
     Public ReadOnly Property NumRinge() As Integer
         Get
             If _NumRinge = -1 Then _
-            _NumRinge = _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblRinge", "GUID_Ringserie=" & clsGlobalFunctions.FormatGUID(GUID_Ringserie, _App.Database.OLEDBConnection, ",", True), 0, _App.Database.OLEDBTransaction, True)
+            _NumRinge = _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblRinge", "GUID_Ringserie=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Ringserie, _App.Database.OLEDBConnection, ",", True), 0, _App.Database.OLEDBTransaction, True)
             Return _NumRinge
         End Get
     End Property
@@ -217,7 +217,7 @@ Public Class clsRinge
             For Each oRow As DataRow In _DataTable_Ringe.Rows
                 _NewBereich = False
                 _RingZahlAlt += 1
-                If CInt(clsGlobalFunctions.NZ(oRow("RingnummerZahl"), 0)) > _RingZahlAlt Then
+                If CInt(Standard.Components.clsGlobalFunctions.NZ(oRow("RingnummerZahl"), 0)) > _RingZahlAlt Then
                     _NewBereich = True
                 End If
                 If _NewBereich Then
@@ -232,13 +232,13 @@ Public Class clsRinge
                         End With
                         _DataTable_Ringbereiche.Rows.Add(newRow)
                     End If
-                    _RingserieString = CStr(clsGlobalFunctions.NZ(oRow("Ringserie"), ""))
-                    _RingStart = CInt(clsGlobalFunctions.NZ(oRow("RingnummerZahl"), 0))
+                    _RingserieString = CStr(Standard.Components.clsGlobalFunctions.NZ(oRow("Ringserie"), ""))
+                    _RingStart = CInt(Standard.Components.clsGlobalFunctions.NZ(oRow("RingnummerZahl"), 0))
                     _RingZahlAlt = _RingStart
                     _RingZahl = _RingStart
                     _RingAnzahl = 1
                 Else
-                    _RingZahl = CInt(clsGlobalFunctions.NZ(oRow("RingnummerZahl"), 0))
+                    _RingZahl = CInt(Standard.Components.clsGlobalFunctions.NZ(oRow("RingnummerZahl"), 0))
                     _RingAnzahl += 1
                 End If
             Next
@@ -274,7 +274,7 @@ Public Class clsRinge
         Dim Step1 As String = ""
         Try
             If GUID_Ringserie.Trim = "" Then Return Nothing
-            If clsGlobalFunctions.GUID_Equal(GUID_Ringserie, Guid.Empty.ToString) Then Return Nothing
+            If Standard.Components.clsGlobalFunctions.GUID_Equal(GUID_Ringserie, Guid.Empty.ToString) Then Return Nothing
 
             Step1 = "1 vor ProgressBar"
             If MaxRingnummer - MinRingnummer > 500 Then
@@ -339,7 +339,7 @@ Public Class clsRinge
         ListOfRings = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT" & _
             " tblRinge.RingnummerZahl AS RingnummerZahl" & _
             " FROM tblRinge" & _
-            " WHERE GUID_Ringserie=" & clsGlobalFunctions.FormatGUID(_GUID_Ringserie, _App.Database.OLEDBConnection, ",", True) & _
+            " WHERE GUID_Ringserie=" & Standard.Components.clsGlobalFunctions.FormatGUID(_GUID_Ringserie, _App.Database.OLEDBConnection, ",", True) & _
             " AND tblRinge.RingnummerZahl >= " & MinRingnummer & _
             " AND tblRinge.RingnummerZahl <= " & MaxRingnummer, _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 
@@ -347,7 +347,7 @@ Public Class clsRinge
         sSQL.Append("GUID_Ring,GUID_Ringserie,GUID_Beobachter,Ringnummer,RingnummerZahl,ID_Ringmaterial,Date_Create,Date_Insert,Date_Changed,Date_Ausgabe,ID_Ringverwendung")
         sSQL.Append(") VALUES ")
         ic = 0
-        Today = clsGlobalFunctions.FormatDate(Now(), _App.Database.OLEDBConnection, False)
+        Today = Standard.Components.clsGlobalFunctions.FormatDate(Now(), _App.Database.OLEDBConnection, False)
         For i As Integer = MinRingnummer To MaxRingnummer
             If Not oProgress Is Nothing Then
                 oProgress.PerformStep()
@@ -363,20 +363,20 @@ Public Class clsRinge
             If ListOfRings.Tables(0).Select("RingnummerZahl=" & i).Length = 0 Then
                 If sValues.Length > 0 Then sValues.Append(",")
                 sValues.Append("(")
-                sValues.Append(clsGlobalFunctions.FormatGUID(Guid.NewGuid.ToString, _App.Database.OLEDBConnection, ",", True) & ",")
-                sValues.Append(clsGlobalFunctions.FormatGUID(_GUID_Ringserie, _App.Database.OLEDBConnection, ",", True) & ",")
+                sValues.Append(Standard.Components.clsGlobalFunctions.FormatGUID(Guid.NewGuid.ToString, _App.Database.OLEDBConnection, ",", True) & ",")
+                sValues.Append(Standard.Components.clsGlobalFunctions.FormatGUID(_GUID_Ringserie, _App.Database.OLEDBConnection, ",", True) & ",")
                 '
-                If clsGlobalFunctions.GUID_Empty(New_GUID_Beobachter) Then
+                If Standard.Components.clsGlobalFunctions.GUID_Empty(New_GUID_Beobachter) Then
                     sValues.Append("NULL,")
                 Else
-                    sValues.Append(clsGlobalFunctions.FormatGUID(New_GUID_Beobachter, _App.Database.OLEDBConnection, ",", True) & ",")
+                    sValues.Append(Standard.Components.clsGlobalFunctions.FormatGUID(New_GUID_Beobachter, _App.Database.OLEDBConnection, ",", True) & ",")
                 End If
                 sValues.Append("'" & i.ToString.Trim & "'," & i.ToString.Trim & ",")
-                sValues.Append(clsGlobalFunctions.FormatValue(ID_Ringmaterial) & ",")
+                sValues.Append(Standard.Components.clsGlobalFunctions.FormatValue(ID_Ringmaterial) & ",")
                 sValues.Append(Today & ",")
                 sValues.Append(Today & ",")
                 sValues.Append(Today & ",")
-                If clsGlobalFunctions.GUID_Empty(New_GUID_Beobachter) Then
+                If Standard.Components.clsGlobalFunctions.GUID_Empty(New_GUID_Beobachter) Then
                     sValues.Append("NULL,")
                 Else
                     sValues.Append(Today & ",")
@@ -416,7 +416,7 @@ Public Class clsRinge
 
         For i As Integer = 0 To GUIDs_Ring.Count - 1
             If SQL.Length > 0 Then SQL.Append(",")
-            SQL.Append(clsGlobalFunctions.FormatGUID(GUIDs_Ring.Item(i), _App.Database.OLEDBConnection, ",", True))
+            SQL.Append(Standard.Components.clsGlobalFunctions.FormatGUID(GUIDs_Ring.Item(i), _App.Database.OLEDBConnection, ",", True))
 
             If SQL.Length > _App.Database.MaxQueryLength Or i = GUIDs_Ring.Count - 1 Then
                 'seit den letzten Änderungen wird hier bei löschen der GUIDs den Datasatz temporär speichern
@@ -474,7 +474,7 @@ Public Class clsRinge
                 SQL.Append("tblRinge.GUID_Beobachter_Alt AS 'GUID_Beobachter_Alt',tblRinge.Date_Ausgabe AS 'Ausgabedatum',")
                 SQL.Append("tblRinge.Ringpraegung AS 'Ringprägung',tblRinge.Bemerkung AS 'Bemerkung',tblRinge.Ringnummer AS 'Ringnummer',tblRinge.RingnummerZahl AS 'RingnummerZahl'")
                 Select Case _App.Database.DBMS
-                    Case CType(2, eDBMS), eDBMS.Oracle, CType(7, eDBMS)
+                    Case CType(2, eDBMS), eDBMS.eOracle, CType(7, eDBMS)
                         SQL.Append(",tblRingserien.Zentrale + ' ' + tblRingserien.Ringserie AS 'Ringserie'")
                         SQL.Append(",tblRingmaterial.ItemValue AS 'Ringmaterial',tblBeobachter.Beobachter AS 'Beobachter',tblBeobachterAlt.Beobachter AS 'Beobachter_Alt',tblBeobachter.Code_Beringer AS 'Code_Beringer',tblBeobachter.Ort AS 'Ort' ")
                         SQL.Append(",tblRingverwendung.ItemValue AS 'Ringverwendung'")
@@ -482,7 +482,7 @@ Public Class clsRinge
                 SQL.Append(" FROM tblRinge")
                 ' Welche Tabellen
                 Select Case _App.Database.DBMS
-                    Case CType(2, eDBMS), eDBMS.Oracle, CType(7, eDBMS)
+                    Case CType(2, eDBMS), eDBMS.eOracle, CType(7, eDBMS)
                         SQL.Append(" LEFT OUTER JOIN tblBeobachter ON tblRinge.GUID_Beobachter=tblBeobachter.GUID_Beobachter")
                         SQL.Append(" LEFT OUTER JOIN tblBeobachter tblBeobachterAlt ON tblRinge.GUID_Beobachter_Alt=tblBeobachterAlt.GUID_Beobachter")
                         SQL.Append(" LEFT OUTER JOIN tblRingserien ON tblRinge.GUID_Ringserie=tblRingserien.GUID_Ringserie")
@@ -498,29 +498,29 @@ Public Class clsRinge
         Select Case Modus
             Case eModus.BeringerRingserie
                 ' Beobachter
-                If Not clsGlobalFunctions.GUID_Empty(GUID_Beobachter) Then
+                If Not Standard.Components.clsGlobalFunctions.GUID_Empty(GUID_Beobachter) Then
                     If Not Where.Length = 0 Then Where.Append(" AND ")
-                    Where.Append("tblRinge.GUID_Beobachter=" & clsGlobalFunctions.FormatGUID(GUID_Beobachter, _App.Database.OLEDBConnection, ",", True))
+                    Where.Append("tblRinge.GUID_Beobachter=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Beobachter, _App.Database.OLEDBConnection, ",", True))
                 End If
                 ' Ringserie
-                If Not clsGlobalFunctions.GUID_Empty(GUID_Ringserie) Then
+                If Not Standard.Components.clsGlobalFunctions.GUID_Empty(GUID_Ringserie) Then
                     If Not Where.Length = 0 Then Where.Append(" AND ")
-                    Where.Append("tblRinge.GUID_Ringserie=" & clsGlobalFunctions.FormatGUID(GUID_Ringserie, _App.Database.OLEDBConnection, ",", True))
+                    Where.Append("tblRinge.GUID_Ringserie=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Ringserie, _App.Database.OLEDBConnection, ",", True))
                 End If
             Case eModus.Ringserie
                 ' Ringserie
-                If Not clsGlobalFunctions.GUID_Empty(GUID_Ringserie) Then
+                If Not Standard.Components.clsGlobalFunctions.GUID_Empty(GUID_Ringserie) Then
                     If Not Where.Length = 0 Then Where.Append(" AND ")
-                    Where.Append("tblRinge.GUID_Ringserie=" & clsGlobalFunctions.FormatGUID(GUID_Ringserie, _App.Database.OLEDBConnection, ",", True))
+                    Where.Append("tblRinge.GUID_Ringserie=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Ringserie, _App.Database.OLEDBConnection, ",", True))
                 End If
             Case eModus.ZentraleRingserie
                 ' Der Beobachter ist die Beringungszentrale, muss also leer sein
                 If Not Where.Length = 0 Then Where.Append(" AND ")
                 Where.Append("tblRinge.GUID_Beobachter IS NULL")      'ist nachher leer
                 ' Ringserie
-                If Not clsGlobalFunctions.GUID_Empty(GUID_Ringserie) Then
+                If Not Standard.Components.clsGlobalFunctions.GUID_Empty(GUID_Ringserie) Then
                     If Not Where.Length = 0 Then Where.Append(" AND ")
-                    Where.Append("tblRinge.GUID_Ringserie=" & clsGlobalFunctions.FormatGUID(GUID_Ringserie, _App.Database.OLEDBConnection, ",", True))
+                    Where.Append("tblRinge.GUID_Ringserie=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Ringserie, _App.Database.OLEDBConnection, ",", True))
                 End If
         End Select
         '
@@ -550,19 +550,19 @@ Public Class clsRinge
         ' Maximalen Zeilen einschränken
         If MaxRows > 0 Then
             Select Case _App.Database.DBMS
-                Case eDBMS.Oracle
+                Case eDBMS.eOracle
                     If Not Where.Length = 0 Then Where.Append(" AND ")
                     Where.Append("ROWNUM < " & MaxRows + 1)
             End Select
         End If
         '            
         If Where.Length > 0 Then SQL.Append(" WHERE " & Where.ToString)
-        clsGlobalFunctions.ReplaceAsStatements(SQL, _App.Database.OLEDBConnection)
+        Standard.Components.clsGlobalFunctions.ReplaceAsStatements(SQL, _App.Database.OLEDBConnection)
         SQL.Append(" ORDER BY tblRinge.RingnummerZahl,Ringnummer")
         ' Maximalen Zeilen einschränken
         If MaxRows > 0 Then
             Select Case _App.Database.DBMS
-                Case eDBMS.PostgreSQL
+                Case eDBMS.ePostGreSQL
                     SQL.Append(" LIMIT " & MaxRows)
             End Select
         End If

@@ -297,7 +297,7 @@ Public Class clsSammlung
         ClearData()
 
         Select Case _App.Database.DBMS
-            Case eDBMS.Oracle_DB, eDBMS.PostgreSQL
+            Case eDBMS.eOracle, eDBMS.ePostGreSQL
                 ' Oracle and PostgreSQL compare names in upper case here. Other systems match
                 ' according to the database collation.
                 _ID_Sammlung = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Sammlung", "tblSammlung", "LTRIM(RTRIM(UPPER(Sammlung))) LIKE UPPER(" & FormatValue(Sammlung.Trim, True, True, "", _App.Database.DBMS) & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction), 0)
@@ -463,7 +463,7 @@ Public Class clsSammlung
                 ' not flagged as deleted.
                 If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "ID_Sammlung", "tblSammlung", "GUID_Sammlung=" & FormatGUID(_GUID_Sammlung, _App.Database.OLEDBConnection), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction) = 0 Then
                     Select Case _App.Database.DBMS
-                        Case eDBMS.Oracle_DB, eDBMS.PostgreSQL
+                        Case eDBMS.eOracle, eDBMS.ePostGreSQL
                             If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "ID_Sammlung", "tblSammlung", "RTRIM(LTRIM(UPPER(Sammlung)))=UPPER(" & FormatValue(_Sammlung.Trim, True, True, "", _App.Database.DBMS) & ") AND NOT Flag_Deleted=1", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction) > 0 Then
                                 blnCanStore = False
                                 _CanStoreErrors.Add("Der angegebene Sammlungsname ist bereits vorhanden.")
@@ -481,7 +481,7 @@ Public Class clsSammlung
                     ' name, so it is not counted.
                     If strID_Sammlung.Trim.ToLower <> _Sammlung.Trim.ToLower Then
                         Select Case _App.Database.DBMS
-                            Case eDBMS.Oracle_DB, eDBMS.PostgreSQL
+                            Case eDBMS.eOracle, eDBMS.ePostGreSQL
                                 If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "ID_Sammlung", "tblSammlung", "RTRIM(LTRIM(UPPER(Sammlung)))=UPPER(" & FormatValue(_Sammlung.Trim, True, True, "", _App.Database.DBMS) & ") AND NOT Flag_Deleted=1", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction) > 0 Then
                                     blnCanStore = False
                                     _CanStoreErrors.Add("Der angegebene Sammlungsname ist bereits vorhanden.")
@@ -535,7 +535,7 @@ Public Class clsSammlung
         strBemerkungForSave = _Bemerkung.Trim
 
         Select Case _App.Database.DBMS
-            Case eDBMS.Oracle_DB
+            Case eDBMS.eOracle
                 _App.NetObjects.Functions.OracleUpdateCLOB_DoWork(_App.Database.OLEDBConnection, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
                 ' Oracle only. A remark longer than 4000 characters is queued for a separate CLOB
                 ' write keyed by GUID, and the statement carries only the first 4000. For example,
@@ -580,7 +580,7 @@ Public Class clsSammlung
         ' writes again.
         If _App.NetObjects.Query.ExecuteNonQuery > 0 Then
             Select Case _App.Database.DBMS
-                Case eDBMS.Oracle_DB
+                Case eDBMS.eOracle
                     ' The queued CLOB write runs only after the INSERT or UPDATE has affected a
                     ' row, so the row it targets exists.
                     _App.NetObjects.Functions.OracleUpdateCLOB_DoWork(_App.Database.OLEDBConnection, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
@@ -592,7 +592,7 @@ Public Class clsSammlung
             Return True
         Else
             Select Case _App.Database.DBMS
-                Case eDBMS.Oracle_DB
+                Case eDBMS.eOracle
                     ' On failure the queued CLOB write is dropped so it is not applied with a
                     ' later store.
                     _App.NetObjects.Functions.OracleUpdateCLOB_Clear()

@@ -852,7 +852,7 @@ Public Class clsShapeFieldList
                 ' These fields exist only on non-Access databases. On Access, lookups by their
                 ' names return -1, and SetFieldVisible or SetFieldCation calls for them do
                 ' nothing. Reproduktion and Qualitaet in the XML default set are examples.
-                If _App.Database.DBMS <> eDBMS.dmsAccess Then
+                If _App.Database.DBMS <> eDBMS.eAccess Then
                     _FieldList.Add(New clsShapeField("Sammlung", "Sammlung", clsShapeField.eFieldDataType.tString, False, False, clsShapeField.eDataSourceType.Daten, "", 10, 64, 64))
                     _FieldList.Add(New clsShapeField("Atlas", "Atlas", clsShapeField.eFieldDataType.tString, False, False, clsShapeField.eDataSourceType.Daten, "", 10, 64, 64))
                     _FieldList.Add(New clsShapeField("Reproduktion", "Repro", clsShapeField.eFieldDataType.tString, False, False, clsShapeField.eDataSourceType.Favoriten, "", 10, 64, 64))
@@ -904,7 +904,7 @@ Public Class clsShapeFieldList
                     _FieldList.Add(New clsShapeField("Anzahl_" & i, "Anz" & i, clsShapeField.eFieldDataType.tInt32, False, False, clsShapeField.eDataSourceType.Daten, "", 6, 64, 64))
                 Next
 
-                If _App.Database.DBMS <> eDBMS.dmsAccess Then
+                If _App.Database.DBMS <> eDBMS.eAccess Then
                     _FieldList.Add(New clsShapeField("Sammlung", "Sammlung", clsShapeField.eFieldDataType.tString, False, False, clsShapeField.eDataSourceType.Daten, "", 6, 64, 64))
                     _FieldList.Add(New clsShapeField("Atlas", "Atlas", clsShapeField.eFieldDataType.tString, False, False, clsShapeField.eDataSourceType.Daten, "", 6, 64, 64))
                     _FieldList.Add(New clsShapeField("Reproduktion", "Repro", clsShapeField.eFieldDataType.tString, False, False, clsShapeField.eDataSourceType.Favoriten, "", 6, 64, 64))
@@ -1086,7 +1086,7 @@ Public Class clsShapeFieldList
                 _FieldList.Add(New clsShapeField("Eigentuemer", "Eigentueme", clsShapeField.eFieldDataType.tString, False, False, clsShapeField.eDataSourceType.OrtsDaten, "Eigentümer", 10, 64, 64))
                 _FieldList.Add(New clsShapeField("Bemerkung", "Bemerkung", clsShapeField.eFieldDataType.tString, False, False, clsShapeField.eDataSourceType.OrtsDaten, "", 10, 64, 64) With {.FieldLength = 0})
 
-                If _App.Database.DBMS <> eDBMS.dmsAccess Then
+                If _App.Database.DBMS <> eDBMS.eAccess Then
                     _FieldList.Add(New clsShapeField("Kastentyp", "Kastentyp", clsShapeField.eFieldDataType.tString, False, False, clsShapeField.eDataSourceType.OrtsDaten, "", 10, 64, 64))
                     _FieldList.Add(New clsShapeField("Landschaftstyp", "Landschaft", clsShapeField.eFieldDataType.tString, False, False, clsShapeField.eDataSourceType.OrtsDaten, "", 10, 64, 64))
                     _FieldList.Add(New clsShapeField("Gewaessertyp", "Gewaessert", clsShapeField.eFieldDataType.tString, False, False, clsShapeField.eDataSourceType.OrtsDaten, "Gewässertyp", 10, 64, 64))
@@ -1122,7 +1122,7 @@ Public Class clsShapeFieldList
                 _FieldList.Add(New clsShapeField("Art_Wissenschaftlich_Habitat", "ArtWissHab", clsShapeField.eFieldDataType.tString, False, False, clsShapeField.eDataSourceType.OrtsDaten, "Artbezeichnung (Habitat, wissenschaftlich)", 10, 64, 64))
                 _FieldList.Add(New clsShapeField("Autor_Habitat", "AutorHab", clsShapeField.eFieldDataType.tString, False, False, clsShapeField.eDataSourceType.OrtsDaten, "Autor (Habitat)", 10, 64, 64))
 
-                If _App.Database.DBMS <> eDBMS.dmsAccess Then
+                If _App.Database.DBMS <> eDBMS.eAccess Then
                     _FieldList.Add(New clsShapeField("Kastentyp", "Kastentyp", clsShapeField.eFieldDataType.tString, False, False, clsShapeField.eDataSourceType.OrtsDaten, "", 10, 64, 64))
                     _FieldList.Add(New clsShapeField("Landschaftstyp", "Landschaft", clsShapeField.eFieldDataType.tString, False, False, clsShapeField.eDataSourceType.OrtsDaten, "", 10, 64, 64))
                     _FieldList.Add(New clsShapeField("Gewaessertyp", "Gewaessert", clsShapeField.eFieldDataType.tString, False, False, clsShapeField.eDataSourceType.OrtsDaten, "Gewässertyp", 10, 64, 64))

@@ -262,7 +262,7 @@ Public Class clsSpatialQuery_Daten
 
                 If InsertToFilterTable Then
                     Select Case Application.Database.DBMS
-                        Case eDBMS.MS_Access
+                        Case eDBMS.eAccess
                             Application.NetObjects.Access.Execute(Application.Database.OLEDBConnection, "UPDATE tblDaten SET Flag_Filter=1 WHERE GUID_Daten=(" & FormatGUID(GUID_Daten, Application.Database.OLEDBConnection, ",", True) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True)
 
                         Case Else
@@ -432,7 +432,7 @@ Public Class clsSpatialQuery_Daten
 
                 Select Case Application.Database.DBMS
 
-                    Case eDBMS.SQL_Server
+                    Case eDBMS.eSQLServer
 
                         sWhere.Clear()
                         sWhere.Append("INSERT INTO " & Application.Database.FilterTable & " ")
@@ -449,7 +449,7 @@ Public Class clsSpatialQuery_Daten
                             End If
                         End While
 
-                    Case eDBMS.PostgreSQL
+                    Case eDBMS.ePostGreSQL
 
                         sWhere.Clear()
                         sWhere.Append("INSERT INTO " & Application.Database.FilterTable & " ")
@@ -462,7 +462,7 @@ Public Class clsSpatialQuery_Daten
                             End If
                         End While
 
-                    Case eDBMS.Oracle_Direct
+                    Case eDBMS.eOracle
 
                         sWhere.Clear()
                         sWhere.Append("INSERT INTO " & Application.Database.FilterTable & " ")
@@ -479,7 +479,7 @@ Public Class clsSpatialQuery_Daten
 
                     ' Access sets Flag_Filter on tblDaten for the whole extent in one UPDATE,
                     ' with no batching and no filter table.
-                    Case eDBMS.MS_Access
+                    Case eDBMS.eAccess
                         sWhere.Clear()
                         sWhere.Append("UPDATE tblDaten SET Flag_Filter=1 ")
                         sWhere.Append("WHERE " & sWhere_xWGS84_yWGS84)
@@ -629,7 +629,7 @@ Public Class clsSpatialQuery_Daten
                     End If
 
                     Select Case Application.Database.DBMS
-                        Case eDBMS.MS_Access
+                        Case eDBMS.eAccess
                             Application.NetObjects.Access.Execute(Application.Database.OLEDBConnection, "UPDATE tblDaten SET Flag_Filter=1 WHERE GUID_Daten=(" & FormatGUID(GUID_Daten, Application.Database.OLEDBConnection, ",", True) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True)
 
                         Case Else
@@ -673,7 +673,7 @@ Public Class clsSpatialQuery_Daten
         If GUIDs_Daten.Count = 0 Then Return True
 
         Select Case Application.Database.DBMS
-            Case eDBMS.SQL_Server, eDBMS.Oracle_Direct, eDBMS.PostgreSQL
+            Case eDBMS.eSQLServer, eDBMS.eOracle, eDBMS.ePostGreSQL
                 ' GUIDs_Daten ist eine Liste mit allen zu filternden GUIDs
                 For Each GUID As String In GUIDs_Daten
                     If GUIDs.Length > 0 Then
@@ -826,7 +826,7 @@ Public Class clsSpatialQuery_Daten
                                     ' Access and SQL Server CE set Flag_Filter on tblDaten one
                                     ' record at a time. The other systems collect GUIDs for
                                     ' batched inserts into the filter table.
-                                    Case eDBMS.MS_Access, eDBMS.SQL_Server_CE
+                                    Case eDBMS.eAccess, eDBMS.eSQLServerCompact
                                         Application.NetObjects.Access.Execute(Application.Database.OLEDBConnection, "UPDATE tblDaten SET Flag_Filter=1 WHERE GUID_Daten=(" & FormatGUID(sGUID_Daten, Application.Database.OLEDBConnection, ",", True) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True)
                                     Case Else
                                         GUIDs_Daten.Add(sGUID_Daten)

@@ -637,7 +637,7 @@ Public Class clsSpatialQuery_Orte
                             ' Access and MySQL get one existence check and one INSERT per
                             ' match, so a GUID already in the filter table is not written
                             ' twice.
-                            Case eDBMS.MSAccess, eDBMS.MySQL
+                            Case eDBMS.eAccess, eDBMS.eMySQL
 
                                 If Application.NetObjects.Access.DCount(Application.Database.OLEDBConnection, "*",
                                                                         Application.Database.FilterTableOrte,
@@ -695,7 +695,7 @@ Public Class clsSpatialQuery_Orte
 
         Select Case Application.Database.DBMS
 
-            Case eDBMS.SQLServer, eDBMS.PostgreSQL, eDBMS.Oracle
+            Case eDBMS.eSQLServer, eDBMS.ePostGreSQL, eDBMS.eOracle
 
                 For Each guid As String In GUIDs_Orte
                     If GUIDs.Length > 0 Then GUIDs.Append(",")

@@ -245,9 +245,9 @@ Public Class clsSpatial_Field_Calulator
             ' Existing entries for this user field are always deleted first; MSSQL and Oracle
             ' match the name without regard to case, other databases match it exactly.
             Select Case Application.Database.DBMS
-              Case eDBMS.MSSQL
+              Case eDBMS.eSQLServer
                 Application.NetObjects.Access.Execute(Application.Database.OLEDBConnection, "DELETE FROM tblDetails WHERE UPPER(UserItem)=UPPER('" & DataBaseField_User.Replace("'", "''") & "') AND GUID_Daten=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Daten, Application.Database.OLEDBConnection), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction)
-              Case eDBMS.Oracle
+              Case eDBMS.eOracle
                 Application.NetObjects.Access.Execute(Application.Database.OLEDBConnection, "DELETE FROM tblDetails WHERE UPPER(UserItem)=UPPER('" & DataBaseField_User.Replace("'", "''") & "') AND GUID_Daten=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Daten, Application.Database.OLEDBConnection), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction)
               Case Else
                 Application.NetObjects.Access.Execute(Application.Database.OLEDBConnection, "DELETE FROM tblDetails WHERE UserItem='" & DataBaseField_User.Replace("'", "''") & "' AND GUID_Daten=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Daten, Application.Database.OLEDBConnection), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction)

@@ -47,7 +47,7 @@ Public Class clsSpezielleArtengruppe
                         ' These two DBMS compare names through UPPER, so names that differ only in
                         ' case count as duplicates. The other branch relies on a plain equality
                         ' test in the database.
-                        Case Enums.eDBMS.OracleServer, CType(4, Enums.eDBMS)
+                        Case Enums.eDBMS.eOracle, CType(4, Enums.eDBMS)
                             If Application.NetObjects.Access.DCount(Application.Database.OLEDBConnection, "*", "tblSpezielleArtengruppen", "UPPER(Artengruppe)=UPPER('" & _Artengruppe.Trim.Replace("'", "''") & "')", Application.Database.CommandTimeOut,
                                                                     Application.Database.OLEDBTransaction, True) > 0 Then
                                 val = False
@@ -67,7 +67,7 @@ Public Class clsSpezielleArtengruppe
                     ' only compared with itself, so the duplicate check is skipped.
                     If id_Artengruppe.ToLower <> _Artengruppe.ToLower Then
                         Select Case Application.Database.DBMS
-                            Case Enums.eDBMS.OracleServer, CType(4, Enums.eDBMS)
+                            Case Enums.eDBMS.eOracle, CType(4, Enums.eDBMS)
                                 If Application.NetObjects.Access.DCount(Application.Database.OLEDBConnection, "*", "tblSpezielleArtengruppen", "UPPER(Artengruppe)=UPPER('" & _Artengruppe.Trim.Replace("'", "''") & "')", Application.Database.CommandTimeOut,
                                                                         Application.Database.OLEDBTransaction, True) > 0 Then
                                     val = False
@@ -410,7 +410,7 @@ Public Class clsSpezielleArtengruppe
             If CanStore = False Then Return False
             b = _Bemerkung.Trim
             Select Case Application.Database.DBMS
-                Case Enums.eDBMS.OracleServer
+                Case Enums.eDBMS.eOracle
                     Application.NetObjects.Functions.OracleUpdateCLOB_DoWork(Application.Database.OLEDBConnection, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction)
                     If b.Length > 4000 Then
                         Application.NetObjects.Functions.OracleUpdateCLOB_Add("tblSpezielleArtengruppen", "Bemerkung", b, "ID_SpezielleGruppe=" & _ID_Artengruppe)
@@ -429,8 +429,8 @@ Public Class clsSpezielleArtengruppe
                 SQL.Append("ID_SpezielleGruppe,ID_Kategorie,Artengruppe,Version,Bemerkung,Flag_Visible")
                 SQL.Append(") VALUES (")
 
-                SQL.Append(_ID_Artengruppe & "," & FormatValue(_ID_Kategorie, False, True, "0", Enums.eDBMS.None, False, False, False) & "," & FormatValue(_Artengruppe, True, True, "", Enums.eDBMS.None, False, False, False) & ",")
-                SQL.Append(FormatValue(_Version, True, True, "", Enums.eDBMS.None, False, False, False) & "," & FormatValue(b, True, True, "", Enums.eDBMS.None, False, False, False) & "," & FormatBoolean(_Flag_Visible, Application.Database.OLEDBConnection))
+                SQL.Append(_ID_Artengruppe & "," & FormatValue(_ID_Kategorie, False, True, "0", Enums.eDBMS.eUnbekannt, False, False, False) & "," & FormatValue(_Artengruppe, True, True, "", Enums.eDBMS.eUnbekannt, False, False, False) & ",")
+                SQL.Append(FormatValue(_Version, True, True, "", Enums.eDBMS.eUnbekannt, False, False, False) & "," & FormatValue(b, True, True, "", Enums.eDBMS.eUnbekannt, False, False, False) & "," & FormatBoolean(_Flag_Visible, Application.Database.OLEDBConnection))
                 SQL.Append(")")
 
                 Application.NetObjects.Query.InitQuery(SQL.ToString)
@@ -439,8 +439,8 @@ Public Class clsSpezielleArtengruppe
 
                 SQL.Append("UPDATE tblSpezielleArtengruppen SET ")
 
-                SQL.Append("ID_Kategorie=" & FormatValue(_ID_Kategorie, False, True, "0", Enums.eDBMS.None, False, False, False) & ",Artengruppe=" & FormatValue(_Artengruppe, True, True, "", Enums.eDBMS.None, False, False, False) & ",Version=" & FormatValue(_Version, True, True, "", Enums.eDBMS.None, False, False, False) & ",")
-                SQL.Append("Bemerkung=" & FormatValue(b, True, True, "", Enums.eDBMS.None, False, False, False) & ",Flag_Visible=" & FormatBoolean(_Flag_Visible, Application.Database.OLEDBConnection))
+                SQL.Append("ID_Kategorie=" & FormatValue(_ID_Kategorie, False, True, "0", Enums.eDBMS.eUnbekannt, False, False, False) & ",Artengruppe=" & FormatValue(_Artengruppe, True, True, "", Enums.eDBMS.eUnbekannt, False, False, False) & ",Version=" & FormatValue(_Version, True, True, "", Enums.eDBMS.eUnbekannt, False, False, False) & ",")
+                SQL.Append("Bemerkung=" & FormatValue(b, True, True, "", Enums.eDBMS.eUnbekannt, False, False, False) & ",Flag_Visible=" & FormatBoolean(_Flag_Visible, Application.Database.OLEDBConnection))
                 SQL.Append(" WHERE ID_SpezielleGruppe=" & _ID_Artengruppe)
 
                 Application.NetObjects.Query.InitQuery(SQL.ToString)
@@ -450,7 +450,7 @@ Public Class clsSpezielleArtengruppe
             ' cleared so that a later Store does not write a stale Bemerkung.
             If Application.NetObjects.Query.ExecuteNonQuery > 0 Then
                 Select Case Application.Database.DBMS
-                    Case Enums.eDBMS.OracleServer
+                    Case Enums.eDBMS.eOracle
                         Application.NetObjects.Functions.OracleUpdateCLOB_DoWork(Application.Database.OLEDBConnection, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction)
                 End Select
 
@@ -460,7 +460,7 @@ Public Class clsSpezielleArtengruppe
                 Application.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.ArtengruppenSuche)
             Else
                 Select Case Application.Database.DBMS
-                    Case Enums.eDBMS.OracleServer
+                    Case Enums.eDBMS.eOracle
                         Application.NetObjects.Functions.OracleUpdateCLOB_Clear()
                 End Select
                 Return False

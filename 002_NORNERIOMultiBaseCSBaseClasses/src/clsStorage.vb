@@ -56,7 +56,7 @@ Public Class clsStorage
     ''' clsGlobalFunctions.ValidateCertificate.
     ''' </summary>
     Private Function ValidateCertificate(ByVal sender As Object, ByVal certificate As X509Certificate, ByVal chain As X509Chain, ByVal sslPolicyErrors As SslPolicyErrors) As Boolean
-        Return clsGlobalFunctions.ValidateCertificate(sender, certificate, chain, sslPolicyErrors)
+        Return Standard.Components.clsGlobalFunctions.ValidateCertificate(sender, certificate, chain, sslPolicyErrors)
     End Function
 
 

@@ -370,7 +370,7 @@ Public Class clsTextbaustein
     Dim Content_Spanish As String = _Content_Spanish.Trim
 
     Select Case _App.Database.DBMS
-      Case eDBMS.Oracle
+      Case eDBMS.eOracle
         ' Runs before this record's long texts are queued.
         _App.NetObjects.Functions.OracleUpdateCLOB_DoWork(_App.Database.OLEDBConnection, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
         ' On Oracle, a text over 4000 characters is queued in full for a separate write. The
@@ -439,14 +439,14 @@ Public Class clsTextbaustein
       ' haschanges auf FALSE setzen, da nichts mehr gespeichert werden muss
       '-------------------------------------------------------------------------------
       Select Case _App.Database.DBMS
-        Case eDBMS.Oracle
+        Case eDBMS.eOracle
           _App.NetObjects.Functions.OracleUpdateCLOB_DoWork(_App.Database.OLEDBConnection, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
       End Select
       _HasChanges = False
       Return True
     Else
       Select Case _App.Database.DBMS
-        Case eDBMS.Oracle
+        Case eDBMS.eOracle
           _App.NetObjects.Functions.OracleUpdateCLOB_Clear()
       End Select
       Return False

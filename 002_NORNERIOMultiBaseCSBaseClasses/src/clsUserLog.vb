@@ -92,7 +92,7 @@ Public Class clsUserLog
         If _App.Version.AppType < 400 Then Return False
         If LogData = False Then Return False
         If GUID_User.Trim = "" Then Return False
-        If clsGlobalFunctions.GUID_Equal(GUID_User, Guid.empty.ToString) = True Then Return False
+        If Standard.Components.clsGlobalFunctions.GUID_Equal(GUID_User, Guid.empty.ToString) = True Then Return False
 
         Dim lValueOld As String
         Select Case Table
@@ -100,15 +100,15 @@ Public Class clsUserLog
                 lSQL = "tblUser"
         End Select
 
-        lValueOld = clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection,
+        lValueOld = Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection,
                                                                          FieldName,
                                                                          lSQL,
-                                                                         "GUID_User=" & clsGlobalFunctions.FormatGUID(GUID_User, _App.Database.OLEDBConnection), 0, Nothing, True), "").ToString
-        If clsGlobalFunctions.IsGUID(lValueOld) = True Then
+                                                                         "GUID_User=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_User, _App.Database.OLEDBConnection), 0, Nothing, True), "").ToString
+        If Standard.Components.clsGlobalFunctions.IsGUID(lValueOld) = True Then
             'Es handelt sich mindestens bei diesem Wert um ein GUID
-            If clsGlobalFunctions.GUID_Equal(lValueOld, ValueNew) = True Then Return True
+            If Standard.Components.clsGlobalFunctions.GUID_Equal(lValueOld, ValueNew) = True Then Return True
         Else
-            If clsGlobalFunctions.Is_Equal(lValueOld, ValueNew) = True Then Return True
+            If Standard.Components.clsGlobalFunctions.Is_Equal(lValueOld, ValueNew) = True Then Return True
         End If
 
         Return AddLog(GUID_User, Table, FieldName, lValueOld, ValueNew, Description, LogText)
@@ -124,7 +124,7 @@ Public Class clsUserLog
         If _App.Version.AppType < 400 Then Return False
         If LogData = False Then Return False
         If GUID_User.Trim = "" Then Return False
-        If clsGlobalFunctions.GUID_Equal(GUID_User, Guid.empty.ToString) = True Then Return False
+        If Standard.Components.clsGlobalFunctions.GUID_Equal(GUID_User, Guid.empty.ToString) = True Then Return False
         If ValueOld.Trim.ToLower = ValueNew.Trim.ToLower Then Return False
         Select Case Table
             Case eLogTable.tblUser
@@ -139,25 +139,25 @@ Public Class clsUserLog
         If lTableName.Length > 50 Then lTableName = lTableName.Substring(0, 50)
         If Description.Length > 255 Then Description = Description.Substring(0, 255)
 
-        sbSQL.Append(clsGlobalFunctions.FormatGUID(Guid.NewGuid.ToString, _App.Database.OLEDBConnection) & ",")              '   GUID_UserLog
-        sbSQL.Append(clsGlobalFunctions.FormatGUID(GUID_User, _App.Database.OLEDBConnection) & ",")                          '   GUID_User
-        sbSQL.Append(clsGlobalFunctions.FormatValue(lTableName) & ",")                                                       '   Tablename
-        sbSQL.Append(clsGlobalFunctions.FormatValue(FieldName) & ",")                                                        '   Fieldname
-        sbSQL.Append(clsGlobalFunctions.FormatValue(ValueOld) & ",")                                                         '   ValueOld
-        sbSQL.Append(clsGlobalFunctions.FormatValue(ValueNew) & ",")                                                         '   ValueNew
-        sbSQL.Append(clsGlobalFunctions.FormatValue(Description) & ",")                                                      '   Description
-        sbSQL.Append(clsGlobalFunctions.FormatGUID(_App.User.GUID_User, _App.Database.OLEDBConnection) & ",")                '   GUID_UserEdit
-        sbSQL.Append(clsGlobalFunctions.FormatValue(lWinUM.GetCurrentUserName) & ",")                                        '   DomainUser
-        sbSQL.Append(clsGlobalFunctions.FormatDate(Now, _App.Database.OLEDBConnection, True) & ",")                          '   ChangeDate
+        sbSQL.Append(Standard.Components.clsGlobalFunctions.FormatGUID(Guid.NewGuid.ToString, _App.Database.OLEDBConnection) & ",")              '   GUID_UserLog
+        sbSQL.Append(Standard.Components.clsGlobalFunctions.FormatGUID(GUID_User, _App.Database.OLEDBConnection) & ",")                          '   GUID_User
+        sbSQL.Append(Standard.Components.clsGlobalFunctions.FormatValue(lTableName) & ",")                                                       '   Tablename
+        sbSQL.Append(Standard.Components.clsGlobalFunctions.FormatValue(FieldName) & ",")                                                        '   Fieldname
+        sbSQL.Append(Standard.Components.clsGlobalFunctions.FormatValue(ValueOld) & ",")                                                         '   ValueOld
+        sbSQL.Append(Standard.Components.clsGlobalFunctions.FormatValue(ValueNew) & ",")                                                         '   ValueNew
+        sbSQL.Append(Standard.Components.clsGlobalFunctions.FormatValue(Description) & ",")                                                      '   Description
+        sbSQL.Append(Standard.Components.clsGlobalFunctions.FormatGUID(_App.User.GUID_User, _App.Database.OLEDBConnection) & ",")                '   GUID_UserEdit
+        sbSQL.Append(Standard.Components.clsGlobalFunctions.FormatValue(lWinUM.GetCurrentUserName) & ",")                                        '   DomainUser
+        sbSQL.Append(Standard.Components.clsGlobalFunctions.FormatDate(Now, _App.Database.OLEDBConnection, True) & ",")                          '   ChangeDate
         Select Case _App.Database.DBMS
-            Case Enums.eDBMS.SQLServer
+            Case Enums.eDBMS.eSQLServer
                 If LogText.Length > 4000 Then
-                    sbSQL.Append(clsGlobalFunctions.FormatValue(LogText.Substring(0, 4000)))                                '   TextLog
+                    sbSQL.Append(Standard.Components.clsGlobalFunctions.FormatValue(LogText.Substring(0, 4000)))                                '   TextLog
                 Else
-                    sbSQL.Append(clsGlobalFunctions.FormatValue(LogText))                                                '   TextLog
+                    sbSQL.Append(Standard.Components.clsGlobalFunctions.FormatValue(LogText))                                                '   TextLog
                 End If
             Case Else
-                sbSQL.Append(clsGlobalFunctions.FormatValue(LogText))
+                sbSQL.Append(Standard.Components.clsGlobalFunctions.FormatValue(LogText))
         End Select
 
 
@@ -181,7 +181,7 @@ Public Class clsUserLog
         If Me.CountLogs(Table) = 0 Then Return True
 
         Select Case _App.Database.DBMS
-            Case Enums.eDBMS.SQLServer, Enums.eDBMS.PostgreSQL, Enums.eDBMS.MySQL
+            Case Enums.eDBMS.eSQLServer, Enums.eDBMS.ePostGreSQL, Enums.eDBMS.eMySQL
                 lNext = True
         End Select
         If lNext = False Then Return False

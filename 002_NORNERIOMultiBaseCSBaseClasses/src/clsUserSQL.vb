@@ -49,14 +49,14 @@ Public Class clsUserSQL
       ' runs and nothing else is checked after it.
       If Application.NetObjects.Access.DCount(Application.Database.OLEDBConnection, "ID_SQL", "tblUserSQL", "ID_SQL=" & _ID_SQL, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction) = 0 Then
         Select Case Application.Database.DBMS
-          Case eDBMS.Oracle, eDBMS.SQLServer
+          Case eDBMS.eOracle, eDBMS.eSQLServer
             ' Oracle and SQL Server compare case-insensitively through UPPER on both sides. A
             ' duplicate counts only for the same user and table type.
             If Application.NetObjects.Access.DCount(Application.Database.OLEDBConnection, "ID_SQL", "tblUserSQL", "LTRIM(RTRIM(UPPER(SQLStatement))) LIKE UPPER(" & _SQLStatement.Trim.FormatValue(True, True, , Application.Database.DBMS) & ") AND ID_TableType=" & _ID_TableType & " AND ID_User=" & _ID_User, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, False) > 0 Then
               CanStore = False
               LastCanStoreErrors.Add("Das angegebene SQL-Statement ist bereits vorhanden.")
             End If
-          Case eDBMS.MYSQL
+          Case eDBMS.eMySQL
             If Application.NetObjects.Access.DCount(Application.Database.OLEDBConnection, "ID_SQL", "tblUserSQL", "LTRIM(RTRIM(CAST(SQLStatement AS varchar(max)))) LIKE " & _SQLStatement.Trim.FormatValue(True, True, , Application.Database.DBMS) & " AND ID_TableType=" & _ID_TableType & " AND ID_User=" & _ID_User, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, False) > 0 Then
               CanStore = False
               LastCanStoreErrors.Add("Das angegebene SQL-Statement ist bereits vorhanden.")
@@ -76,12 +76,12 @@ Public Class clsUserSQL
       End If
       If SQLStatementCurrent <> _SQLStatement Then
         Select Case Application.Database.DBMS
-          Case eDBMS.Oracle, eDBMS.SQLServer
+          Case eDBMS.eOracle, eDBMS.eSQLServer
             If Application.NetObjects.Access.DCount(Application.Database.OLEDBConnection, "ID_SQL", "tblUserSQL", "LTRIM(RTRIM(UPPER(SQLStatement))) LIKE UPPER(" & _SQLStatement.Trim.FormatValue(True, True, , Application.Database.DBMS) & ") AND ID_TableType=" & _ID_TableType & " AND ID_User=" & _ID_User, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, False) > 0 Then
               CanStore = False
               LastCanStoreErrors.Add("Das angegebene SQL-Statement ist bereits vorhanden.")
             End If
-          Case eDBMS.MYSQL
+          Case eDBMS.eMySQL
             If Application.NetObjects.Access.DCount(Application.Database.OLEDBConnection, "ID_SQL", "tblUserSQL", "LTRIM(RTRIM(CAST(SQLStatement AS varchar(max)))) LIKE " & _SQLStatement.Trim.FormatValue(True, True, , Application.Database.DBMS) & " AND ID_TableType=" & _ID_TableType & " AND ID_User=" & _ID_User, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, False) > 0 Then
               CanStore = False
               LastCanStoreErrors.Add("Das angegebene SQL-Statement ist bereits vorhanden.")
@@ -245,7 +245,7 @@ Public Class clsUserSQL
     Dim Description As String = _Description.Trim
     Dim SQLStatement As String = _SQLStatement.Trim
     Select Case Application.Database.DBMS
-      Case eDBMS.Oracle
+      Case eDBMS.eOracle
         Application.NetObjects.Functions.OracleUpdateCLOB_DoWork(Application.Database.OLEDBConnection, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction)
         ' Oracle texts over 4000 characters are queued in full and written truncated here. For
         ' example, a 5000-character statement goes into the SQL as its first 4000 characters. The
@@ -267,18 +267,18 @@ Public Class clsUserSQL
       SB.Append("ID_SQL,SQLName,Description,SQLStatement,ID_User,ID_TableType")
       SB.Append(") VALUES (")
       SB.Append(_ID_SQL & "," &
-                 _SQLName.FormatValue(True, True, , eDBMS.MS_Access_AKDB) & "," &
-                 Description.FormatValue(True, True, , eDBMS.MS_Access_AKDB) & "," &
-                 SQLStatement.FormatValue(True, True, , eDBMS.MS_Access_AKDB, CBool(Application.Database.DBMS), True) & "," &
+                 _SQLName.FormatValue(True, True, , eDBMS.eAccess) & "," &
+                 Description.FormatValue(True, True, , eDBMS.eAccess) & "," &
+                 SQLStatement.FormatValue(True, True, , eDBMS.eAccess, CBool(Application.Database.DBMS), True) & "," &
                  _ID_User & "," &
                  _ID_TableType)
       SB.Append(")")
       Application.NetObjects.Query.InitQuery(SB.ToString)
     Else
       SB.Append("UPDATE tblUserSQL SET ")
-      SB.Append("SQLName=" & _SQLName.FormatValue(True, True, , eDBMS.MS_Access_AKDB) & "," &
-                "Description=" & Description.FormatValue(True, True, , eDBMS.MS_Access_AKDB) & "," &
-                "SQLStatement=" & SQLStatement.FormatValue(True, True, , eDBMS.MS_Access_AKDB, CBool(Application.Database.DBMS), True) & ",")
+      SB.Append("SQLName=" & _SQLName.FormatValue(True, True, , eDBMS.eAccess) & "," &
+                "Description=" & Description.FormatValue(True, True, , eDBMS.eAccess) & "," &
+                "SQLStatement=" & SQLStatement.FormatValue(True, True, , eDBMS.eAccess, CBool(Application.Database.DBMS), True) & ",")
       SB.Append("ID_User=" & _ID_User & "," &
                 "ID_TableType=" & _ID_TableType)
       SB.Append(" WHERE ID_SQL=" & _ID_SQL)
@@ -287,14 +287,14 @@ Public Class clsUserSQL
     ' Success requires at least one affected row; only then is HasChanges reset.
     If Application.NetObjects.Query.ExecuteNonQuery > 0 Then
       Select Case Application.Database.DBMS
-        Case eDBMS.Oracle
+        Case eDBMS.eOracle
           Application.NetObjects.Functions.OracleUpdateCLOB_DoWork(Application.Database.OLEDBConnection, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction)
       End Select
       _HasChanges = False
       Return True
     End If
     Select Case Application.Database.DBMS
-      Case eDBMS.Oracle
+      Case eDBMS.eOracle
         Application.NetObjects.Functions.OracleUpdateCLOB_Clear()
     End Select
     Return False

@@ -560,7 +560,7 @@ Public Class clsWorkerItem
 		End If
 
 		Select Case _App.Database.DBMS
-			Case eDBMS.Oracle
+			Case eDBMS.eOracle
 				' The same DoWork call runs again after a successful execute, further down.
 				_App.NetObjects.Functions.OracleUpdateCLOB_DoWork(_App.Database.OLEDBConnection, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
 				' Text longer than 4000 characters is queued as a separate CLOB update keyed
@@ -606,7 +606,7 @@ Public Class clsWorkerItem
 		' updates run only in that case and are discarded otherwise.
 		If _App.NetObjects.Query.ExecuteNonQuery > 0 Then
 			Select Case _App.Database.DBMS
-				Case eDBMS.Oracle
+				Case eDBMS.eOracle
 					_App.NetObjects.Functions.OracleUpdateCLOB_DoWork(_App.Database.OLEDBConnection, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
 			End Select
 
@@ -614,7 +614,7 @@ Public Class clsWorkerItem
 			Return True
 		Else
 			Select Case _App.Database.DBMS
-				Case eDBMS.Oracle : _App.NetObjects.Functions.OracleUpdateCLOB_Clear()
+				Case eDBMS.eOracle : _App.NetObjects.Functions.OracleUpdateCLOB_Clear()
 			End Select
 
 			' On failure the change flag stays set, so a later Store tries again with the full

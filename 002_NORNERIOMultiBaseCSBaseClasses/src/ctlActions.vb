@@ -385,12 +385,12 @@ Public Class ctlActions
 
         ' Removes the whole MsgBoxes subkey under this application's VB settings, then the five
         ' named flags below.
-        _App.NetObjects.Registry.DeleteSubKey(clsRegistry.eRegistryType.CurrentUser, "Software\VB and VBA Program Settings\" & Application.Version.AppTitle, "MsgBoxes")
-        _App.NetObjects.Registry.DeleteSetting(clsRegistry.eRegistryType.CurrentUser, strMsgDontShowMeThisDialogAgain, "MultiBaseCS_Exit")
-        _App.NetObjects.Registry.DeleteSetting(clsRegistry.eRegistryType.CurrentUser, strMsgDontShowMeThisDialogAgain, "MultiBaseCS_InfoBundesland")
-        _App.NetObjects.Registry.DeleteSetting(clsRegistry.eRegistryType.CurrentUser, strMsgDontShowMeThisDialogAgain, "MultiBaseCS_KeinePunkteInDerKarte")
-        _App.NetObjects.Registry.DeleteSetting(clsRegistry.eRegistryType.CurrentUser, strMsgDontShowMeThisDialogAgain, "MultiBaseCS_DisableLiveProjection")
-        _App.NetObjects.Registry.DeleteSetting(clsRegistry.eRegistryType.CurrentUser, strMsgDontShowMeThisDialogAgain, "MultiBaseCS_MissingSystemComponents")
+        _App.NetObjects.Registry.DeleteSubKey(clsRegistry.eRegistryType.HKEY_CURRENT_USER, "Software\VB and VBA Program Settings\" & Application.Version.AppTitle, "MsgBoxes")
+        _App.NetObjects.Registry.DeleteSetting(clsRegistry.eRegistryType.HKEY_CURRENT_USER, strMsgDontShowMeThisDialogAgain, "MultiBaseCS_Exit")
+        _App.NetObjects.Registry.DeleteSetting(clsRegistry.eRegistryType.HKEY_CURRENT_USER, strMsgDontShowMeThisDialogAgain, "MultiBaseCS_InfoBundesland")
+        _App.NetObjects.Registry.DeleteSetting(clsRegistry.eRegistryType.HKEY_CURRENT_USER, strMsgDontShowMeThisDialogAgain, "MultiBaseCS_KeinePunkteInDerKarte")
+        _App.NetObjects.Registry.DeleteSetting(clsRegistry.eRegistryType.HKEY_CURRENT_USER, strMsgDontShowMeThisDialogAgain, "MultiBaseCS_DisableLiveProjection")
+        _App.NetObjects.Registry.DeleteSetting(clsRegistry.eRegistryType.HKEY_CURRENT_USER, strMsgDontShowMeThisDialogAgain, "MultiBaseCS_MissingSystemComponents")
 
         ' Also resets the subquery info flag that is kept in application tags.
         _App.Tags.BeobachtungenList_ShowInfo_SubQuery = False

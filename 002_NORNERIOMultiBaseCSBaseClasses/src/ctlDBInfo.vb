@@ -256,7 +256,7 @@ Public Class ctlDBInfo
             ' cKategorieDBMS. Any other DBMS adds nothing in this block, but the shared rows after
             ' it still run.
             Select Case _App.Database.DBMS
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess
 
                     If Not tDataBaseInfos.DataBaseManagementsystem Is Nothing Then
                         .Refresh()
@@ -285,7 +285,7 @@ Public Class ctlDBInfo
                     itmID = .Items.Add("Dateiname der Datenbank", IO.Path.GetFileName(_App.NetObjects.Access.GetFileName(_App.Database.OLEDBConnection)), False, cKategorieDBMSAccess, "Dateiname der Datenbank", True)
                     .Items(itmID).DefaultValue = .Items(itmID).Value
 
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQL_Server, NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
                     If Not tDataBaseInfos.DataBaseManagementsystem Is Nothing Then
                         .Refresh()
                         System.Windows.Forms.Application.DoEvents()
@@ -776,7 +776,7 @@ Public Class ctlDBInfo
 
         Select Case _App.Database.DBMS
 
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQL_Server
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                 ' The inner join to sys.objects keeps only triggers that belong to a table or
                 ' view. Database-level triggers have parent_id 0, match no object, and are left
                 ' out.
@@ -805,7 +805,7 @@ Public Class ctlDBInfo
 
             ' USER_TRIGGERS lists only the triggers owned by the schema of the current connection,
             ' not those of other schemas.
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
                 SQL = "SELECT * FROM USER_TRIGGERS"
                 DS = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, SQL, _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
                 For Each DR As DataRow In DS.Tables(0).Rows

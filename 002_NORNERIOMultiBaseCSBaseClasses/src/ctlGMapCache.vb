@@ -187,16 +187,16 @@ Public Class ctlGMapCache
             If DeleteOnlyOldItems Then
                 Select Case Application.NetObjects.Access.DBMS(_App.Map.GMap_Cache_Connection)
 
-                    Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSSQL, NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSSQLAzure
+                    Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                         ' DATEDIFF(day, ...) counts date boundaries, while the PostgreSQL branch
                         ' compares exact timestamps. So a tile can be deleted up to a day earlier
                         ' here. The 90 days must match the menu tooltip text.
                         strSQL = "DELETE FROM GMapNETcache WHERE Type=" & CInt(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(row.Cells("Type").Value, 0)) & " AND DATEDIFF(day, InsertDate, getdate()) > 90"
 
-                    Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSSQLCE
+                    Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServerCompact
                         strSQL = "DELETE FROM GMapNETcache WHERE Type=" & CInt(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(row.Cells("Type").Value, 0)) & " AND DATEDIFF(day, InsertDate, getdate()) > 90"
 
-                    Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.PostgreSQL
+                    Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                         strSQL = "DELETE FROM ""GMapNETcache"" WHERE ""Type""=" & CInt(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(row.Cells("Type").Value, 0)) & " AND ""InsertDate"" < now() - interval '90 days'"
                 End Select
 
@@ -237,7 +237,7 @@ Public Class ctlGMapCache
         If _App.Map.GMap_IsCacheUsed = False Then Return False
 
         Select Case _App.NetObjects.Access.DBMS(_App.Map.GMap_Cache_Connection)
-            Case Enums.eDBMS.PostgreSQL
+            Case Enums.eDBMS.ePostGreSQL
                 ' Caption and MaxKachelalter are placeholders that are filled for each row in the
                 ' loop below. MIN(Type) just returns the group key. The column order fixes the
                 ' indexes used when the grid is set up.

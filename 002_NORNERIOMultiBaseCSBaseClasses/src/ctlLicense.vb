@@ -309,7 +309,7 @@ Public Class ctlLicense
                         ' Only SQL Server and Oracle add location rows. For Oracle, the instance
                         ' is shown as SID and the database as schema.
                         Select Case DBMS
-                            Case eDBMS.SQLServer
+                            Case eDBMS.eSQLServer
 
                                 row = dt.Rows.Add() 'Instanz/Port
                                 With row
@@ -323,7 +323,7 @@ Public Class ctlLicense
                                     .Item("Wert") = _App.License_DataBase.ConnectionDataBase
                                 End With
 
-                            Case eDBMS.Oracle
+                            Case eDBMS.eOracle
                                 row = dt.Rows.Add() 'SID
                                 With row
                                     .Item("Beschreibung") = "SID der Lizenzdatenbank"

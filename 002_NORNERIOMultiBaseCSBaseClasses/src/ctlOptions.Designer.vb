@@ -631,7 +631,7 @@ Partial Class ctlOptions
         '
         'cboBundesland
         '
-        Me.cboBundesland.Bundesland = NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.BRD
+        Me.cboBundesland.Bundesland = NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Deutschland
         Me.cboBundesland.IncludeAWZ = False
         Me.cboBundesland.IncludeDL = True
         Me.cboBundesland.IncludeNoItem = False

@@ -192,7 +192,7 @@ Public Class DataBaseConnectionDialogStyle
                 .SavePassword = SavePassword
                 .ServerName = ServerName
                 .UserID = UserID
-                .SDFDatabase = SDFFile
+                .AttachDBFilename = SDFFile
             End With
             Return o
         End Get
@@ -203,7 +203,7 @@ Public Class DataBaseConnectionDialogStyle
             SavePassword = value.SavePassword
             ServerName = value.ServerName
             UserID = value.UserID
-            SDFFile = value.SDFDatabase
+            SDFFile = value.AttachDBFilename
             ' SDFFile is read through its getter, which yields an empty string while the standard
             ' option is checked. File.Exists then returns False and standard mode stays. Compact
             ' mode is chosen only when the file exists and compact is allowed.

@@ -17,7 +17,7 @@ Public Class DataBaseConnectionProperties
     Private _SavePassword As Boolean = False
 
     Private _AttachDBFilename As String = ""
-    Private _DBMS As Enums.eDBMS = Enums.eDBMS.SQL_Server
+    Private _DBMS As Enums.eDBMS = Enums.eDBMS.eSQLServer
 
     Public Property DBMS() As Enums.eDBMS
         Get

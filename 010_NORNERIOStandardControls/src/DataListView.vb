@@ -151,7 +151,7 @@ Public Class DataListView
     Private Sub DataListView_ColumnClick(ByVal sender As Object, ByVal e As ColumnClickEventArgs)
         ' Clicks cycle the order: None or Descending becomes Ascending, and Ascending becomes
         ' Descending.
-        If Sorting = SortOrder.None OrElse Sorting = SortOrder.Descending Then
+        If Sorting = SortOrder.Unspecified OrElse Sorting = SortOrder.Descending Then
             Sorting = SortOrder.Ascending
             dv.Sort = Columns(0).Text & " ASC"
         ElseIf Sorting = SortOrder.Ascending Then

@@ -545,14 +545,14 @@ Public Class ctlProgress
             GridViewLogs.Rows(newRow).Cells.Item("Log").Value = LogText
             Select Case Type
                 Case LogType.eInfo
-                    GridViewLogs.Rows(newRow).Cells.Item("Img").Value = Ress.GetArray(eIcons16.InfoCircle, Imaging.ImageFormat.Png)
+                    GridViewLogs.Rows(newRow).Cells.Item("Img").Value = Ress.GetArray(eIcons16.Information_2, Imaging.ImageFormat.Png)
                     ' The type labels are padded to the same width so the saved log text lines up.
                     GridViewLogs.Rows(newRow).Cells.Item("Type").Value = "Info    :"
                 Case LogType.eWarning
-                    GridViewLogs.Rows(newRow).Cells.Item("Img").Value = Ress.GetArray(eIcons16.AttentionOctagon, Imaging.ImageFormat.Png)
+                    GridViewLogs.Rows(newRow).Cells.Item("Img").Value = Ress.GetArray(eIcons16.Warning, Imaging.ImageFormat.Png)
                     GridViewLogs.Rows(newRow).Cells.Item("Type").Value = "Warnung :"
                 Case LogType.eError
-                    GridViewLogs.Rows(newRow).Cells.Item("Img").Value = Ress.GetArray(eIcons16.ErrorOctagon, Imaging.ImageFormat.Png)
+                    GridViewLogs.Rows(newRow).Cells.Item("Img").Value = Ress.GetArray(eIcons16.Sign_Error, Imaging.ImageFormat.Png)
                     GridViewLogs.Rows(newRow).Cells.Item("Type").Value = "Error   :"
             End Select
             ' The grid scrolls so the new row is the last one shown. With row index 20 and 10

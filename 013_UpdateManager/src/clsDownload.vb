@@ -214,7 +214,7 @@ Public Class clsDownload
             If IsNewVersion(mWebVersion, mLocalVersion) And mWebFileSize > 0 Then          ' check WebVersion > LocalVersion
                 mHasDownload = True
             Else
-                mHasDownload = True
+                mHasDownload = False
             End If
         Catch ex As Exception
 

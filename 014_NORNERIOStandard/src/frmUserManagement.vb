@@ -274,13 +274,13 @@ Public Class frmUserManagement
         Select Case mDomaeneType
 
             Case eDomainType.LocalComputer
-                col = Usermngt.GetAllLocalUsers(eWindowsUserType.UsersAndGroups)
+                col = Usermngt.GetAllLocalUsers(BaseClasses.Enums.eWindowsUserType.UsersAndGroups)
 
             Case eDomainType.WorkgroupComputer
-                col = Usermngt.GetAllComputerUsers(mDomaene, eWindowsUserType.UsersAndGroups)
+                col = Usermngt.GetAllComputerUsers(mDomaene, BaseClasses.Enums.eWindowsUserType.UsersAndGroups)
 
             Case eDomainType.Domain
-                col = Usermngt.GetAllDomainUsers(mDomaene, eWindowsUserType.UsersAndGroups)
+                col = Usermngt.GetAllDomainUsers(mDomaene, BaseClasses.Enums.eWindowsUserType.UsersAndGroups)
 
         End Select
 

@@ -2,7 +2,7 @@ Imports System.ComponentModel
 Imports System.Globalization
 Imports System.Reflection
 
-Friend Class EnumDescConverter
+Public Class EnumDescConverter
     Inherits EnumConverter
 
     Private _enumType As System.Type

@@ -8,7 +8,7 @@ Imports System.IO
 ''' Describes one coordinate reference system, filled from an EPSG code. Until a fill succeeds, EPSG
 ''' is 0, the strings are empty and Bounds is Nothing.
 ''' </summary>
-Public Class clsCoordinateSystem
+Partial Public Class clsCoordinateSystem
 
     Private _PROJ4 As String = ""           'Projektion, die dieses System beschreibt
     Private _ESRIString As String = ""      'Projektion, die dieses System beschreibt

@@ -141,10 +141,10 @@ Partial Public Class clsFunctions
             If Bytes.Length = 0 Then Return Nothing
         End If
 
-        Dim vShape As Shape
+        Dim vShape As DotSpatial.Data.Shape
         Dim vFeature As Feature
 
-        Dim MS As New IO.MemoryStream
+        Dim MS As New System.IO.MemoryStream
         MS.Write(Bytes, 0, Bytes.Length)
         MS.Position = 0
 
@@ -465,8 +465,8 @@ Partial Public Class clsFunctions
 
     Public Function CreateMapTilesDataBase(Foldername As String, Filename As String, Optional AppTitle As String = "Kacheldatenbank erstellen", Optional Owner As IWin32Window = Nothing) As Boolean
         Dim Connection As SqlCeConnection
-        Dim DirRoot, DirZoom, DirX As IO.DirectoryInfo
-        Dim FileTile As IO.FileInfo
+        Dim DirRoot, DirZoom, DirX As System.IO.DirectoryInfo
+        Dim FileTile As System.IO.FileInfo
         Dim Access As NORNERIO.Standard.Components.clsAccess
         Dim SQL As String = ""
         Dim NumTiles As Integer
@@ -477,20 +477,20 @@ Partial Public Class clsFunctions
 
         If Foldername.Trim = "" Then Return False
         If Filename.Trim = "" Then Return False
-        If Not IO.Directory.Exists(Foldername.Trim) Then Return False
+        If Not System.IO.Directory.Exists(Foldername.Trim) Then Return False
 
-        If IO.File.Exists(Filename.Trim) Then IO.File.Delete(Filename.Trim)
+        If System.IO.File.Exists(Filename.Trim) Then System.IO.File.Delete(Filename.Trim)
         ' Stops if the old file could not be removed, because CreateDatabase needs the target file
         ' to be absent.
-        If IO.File.Exists(Filename.Trim) Then Return False
+        If System.IO.File.Exists(Filename.Trim) Then Return False
 
-        Dim MS As IO.MemoryStream
+        Dim MS As System.IO.MemoryStream
         Dim Bytes() As Byte
         Dim Engine As New SqlCeEngine
         Engine.LocalConnectionString = "Datasource=" & Filename
         Engine.CreateDatabase()
         Application.DoEvents()
-        If Not IO.File.Exists(Filename.Trim) Then Return False
+        If Not System.IO.File.Exists(Filename.Trim) Then Return False
 
         Connection = New SqlCeConnection
         ' The value 4091 raises the database size cap to the SQL Server Compact maximum, in
@@ -504,7 +504,7 @@ Partial Public Class clsFunctions
         '
         ' Anzahl der Kacheln ermitteln
         '
-        DirRoot = New IO.DirectoryInfo(Foldername)
+        DirRoot = New System.IO.DirectoryInfo(Foldername)
         ' This counting pass only sizes the progress bar. Its filters must match those of the
         ' insert loop, or the bar will not end at MaxValue.
         For Each DirZoom In DirRoot.GetDirectories
@@ -512,7 +512,7 @@ Partial Public Class clsFunctions
             For Each DirX In DirZoom.GetDirectories
                 If Not clsGlobalFunctions.IsNumber(DirX.Name.Trim) Then Continue For
                 For Each FileTile In DirX.GetFiles
-                    If Not clsGlobalFunctions.IsNumber(IO.Path.GetFileNameWithoutExtension(FileTile.FullName.Trim)) Then Continue For
+                    If Not clsGlobalFunctions.IsNumber(System.IO.Path.GetFileNameWithoutExtension(FileTile.FullName.Trim)) Then Continue For
                     NumTiles = NumTiles + 1
                 Next
             Next
@@ -533,7 +533,7 @@ Partial Public Class clsFunctions
         End With
 
         ' Row 1 stores a fresh GUID, so each built database gets its own identifier.
-        SQL = "INSERT INTO tblParameter (ID_Parameter,Parameter) VALUES (1," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(Guid.NewGuid.ToString, NORNERIO.Standard.BaseClasses.Enums.eDBMS.SqlServerCe, ",", True) & ")"
+        SQL = "INSERT INTO tblParameter (ID_Parameter,Parameter) VALUES (1," & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(Guid.NewGuid.ToString, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServerCompact, ",", True) & ")"
         Using cmd As New SqlCeCommand(SQL, Connection)
             cmd.ExecuteNonQuery()
         End Using
@@ -545,8 +545,8 @@ Partial Public Class clsFunctions
                 If Not clsGlobalFunctions.IsNumber(DirX.Name.Trim) Then Continue For
                 TileX = CInt(DirX.Name.Trim)
                 For Each FileTile In DirX.GetFiles
-                    If Not clsGlobalFunctions.IsNumber(IO.Path.GetFileNameWithoutExtension(FileTile.FullName.Trim)) Then Continue For
-                    TileY = CInt(IO.Path.GetFileNameWithoutExtension(FileTile.FullName.Trim))
+                    If Not clsGlobalFunctions.IsNumber(System.IO.Path.GetFileNameWithoutExtension(FileTile.FullName.Trim)) Then Continue For
+                    TileY = CInt(System.IO.Path.GetFileNameWithoutExtension(FileTile.FullName.Trim))
 
                     If oProgress.IsCancelClicked Then
                         ' Answering No clears the flag so the question is not repeated for the
@@ -568,7 +568,7 @@ Partial Public Class clsFunctions
                         Continue For
                     End If
 
-                    MS = New IO.MemoryStream
+                    MS = New System.IO.MemoryStream
                     ' Every tile is stored as PNG, whatever its source format.
                     Img.Save(MS, Imaging.ImageFormat.Png)
                     Bytes = MS.ToArray

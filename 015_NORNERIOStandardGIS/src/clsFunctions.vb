@@ -423,7 +423,7 @@ Partial Public Class clsFunctions
 
 
         Select Case oUDLData.DBMS
-            Case Enums.eDBMS.MsSQLServer
+            Case Enums.eDBMS.eSQLServer
                 ConStr = oUDLData.ConnectionString
                 ' A trailing semicolon keeps the appended timeout key separate from the last
                 ' existing key.
@@ -449,14 +449,14 @@ Partial Public Class clsFunctions
 
             ' PostgreSQL and Oracle are not test-opened here; the ping above is their only
             ' reachability check.
-            Case Enums.eDBMS.PostgreSQL
+            Case Enums.eDBMS.ePostGreSQL
                 ConStr = oUDLData.ConnectionString
                 PgSqlCache = New PostgreSQLPureImageCache
                 PgSqlCache.ConnectionString = ConnectionString
                 If PgSqlCache.Initialized = False Then PgSqlCache.Initialize()
                 Return PgSqlCache
 
-            Case Enums.eDBMS.Oracle
+            Case Enums.eDBMS.eOracle
                 ConStr = oUDLData.ConnectionString
                 OrClCache = New OraclePureImageCache
                 OrClCache.ConnectionString = ConnectionString

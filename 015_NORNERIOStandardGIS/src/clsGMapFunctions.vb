@@ -353,9 +353,9 @@ Public Class clsGMapFunctions
         ' returns Nothing.
         Select Case GroupName.Trim.ToLower
             Case "bing"
-                Return Res.GetImage(RessourcenFiles.eIcons16.Bing_Map_G)
+                Return Res.GetImage(RessourcenFiles.eIcons16.Bing_Maps)
             Case "here"
-                Return Res.GetImage(RessourcenFiles.eIcons16.Here_Map_G)
+                Return Res.GetImage(RessourcenFiles.eIcons16.Here_Maps)
         End Select
         Return Nothing
 
@@ -372,9 +372,9 @@ Public Class clsGMapFunctions
         ' return an image; every other name returns Nothing.
         Select Case GroupName.Trim.ToLower
             Case "bing"
-                Return Res.GetImage(RessourcenFiles.eIcons32.Bing_Map)
+                Return Res.GetImage(RessourcenFiles.eIcons32.Bing_Maps)
             Case "here"
-                Return Res.GetImage(RessourcenFiles.eIcons32.Here_Map)
+                Return Res.GetImage(RessourcenFiles.eIcons32.Here_Maps)
         End Select
         Return Nothing
     End Function

@@ -199,7 +199,7 @@ Public Class clsGPX
                 'Create LineString
                 With mItem
                     .Name = mOldName
-                    .Geometry = New LineString(mListCords)
+                    .Geometry = New LineString(mListCords.ToArray())
                 End With
                 Return mItem
 
@@ -234,7 +234,7 @@ Public Class clsGPX
 
         Try
 
-            If IO.File.Exists(FileName) = False Then Return False
+            If System.IO.File.Exists(FileName) = False Then Return False
 
             oXMLBase = New XmlDocument()
             ' With no resolver, DTD or entity references are not fetched from outside the file.
@@ -303,9 +303,9 @@ Public Class clsGPX
 
         Dim mXmlTextWriter As XmlTextWriter
         Try
-            If IO.File.Exists(Filename) Then IO.File.Delete(Filename)
+            If System.IO.File.Exists(Filename) Then System.IO.File.Delete(Filename)
             ' If the old file could not be removed, nothing is written.
-            If IO.File.Exists(Filename) Then Return False
+            If System.IO.File.Exists(Filename) Then Return False
 
             mXmlTextWriter = New XmlTextWriter(Filename, System.Text.Encoding.GetEncoding("UTF-8"))
             With mXmlTextWriter
@@ -325,14 +325,14 @@ Public Class clsGPX
             If Me.WriteMetaData(mXmlTextWriter) = False Then
                 ' On failure the partial file is removed so no truncated GPX stays behind.
                 mXmlTextWriter.Close()
-                If IO.File.Exists(Filename) Then IO.File.Delete(Filename)
+                If System.IO.File.Exists(Filename) Then System.IO.File.Delete(Filename)
                 Return False
             End If
 
             For i As Integer = 0 To Me.Count - 1
                 If WriteData(mXmlTextWriter, Item(i)) = False Then
                     mXmlTextWriter.Close()
-                    If IO.File.Exists(Filename) Then IO.File.Delete(Filename)
+                    If System.IO.File.Exists(Filename) Then System.IO.File.Delete(Filename)
                     Return False
                 End If
             Next
@@ -405,7 +405,7 @@ Public Class clsGPX
                 End With
 
 
-            ElseIf TypeOf (oItem.Geometry) Is DotSpatial.Topology.Polygon Then
+            ElseIf TypeOf (oItem.Geometry) Is NetTopologySuite.Geometries.Polygon Then
                 oPolygon = oItem.Geometry
 
                 With oXMLObj
@@ -655,7 +655,7 @@ Public Class clsGPX
                             End If
                         Next
 
-                        mLine = New LineString(mLines)
+                        mLine = New LineString(mLines.ToArray())
                         mLineArrayString(mSegmentIndex) = mLine
                         mSegmentIndex += 1
 
@@ -760,7 +760,7 @@ Public Class clsGPX
 
             Next
 
-            mLine = New LineString(mLines)
+            mLine = New LineString(mLines.ToArray())
             mItem = New clsGPXItem
             'add Line
             With mItem

@@ -230,7 +230,7 @@ Public Class clsGeoPackage
     For Each Col As DataColumn In oFeatureSet.DataTable.Columns
       If Access.ExistField(_Cnn, FeatureSetName, Col.ColumnName) = False Then
         Sb.Clear()
-        Sb.Append("ALTER TABLE '" & FeatureSetName & "' ADD " & QuoteIdentifier(Col.ColumnName) & " " & Access.GetSQLDataType(Col.DataType, eDBMS.SQLite, "", Col.MaxLength))
+        Sb.Append("ALTER TABLE '" & FeatureSetName & "' ADD " & QuoteIdentifier(Col.ColumnName) & " " & Access.GetSQLDataType(Col.DataType, eDBMS.eSQLite, "", Col.MaxLength))
         Access.Execute(_Cnn, Sb.ToString)
       End If
     Next
@@ -276,7 +276,7 @@ Public Class clsGeoPackage
       Sb.Append("?")
       For Each Col As DataColumn In oFeatureSet.DataTable.Columns
         If Access.IsColumnNumeric(Col) Then
-          Sb.Append("," & clsGlobalFunctions.FormatValue(feat.DataRow(Col.ColumnName).ToString.Replace(",", "."), False, True, "", eDBMS.SQLite))
+          Sb.Append("," & clsGlobalFunctions.FormatValue(feat.DataRow(Col.ColumnName).ToString.Replace(",", "."), False, True, "", eDBMS.eSQLite))
         ElseIf Access.IsColumnDate(Col) Then
           If IsDate(feat.DataRow(Col.ColumnName)) Then
             Sb.Append(",'" & CDate(feat.DataRow(Col.ColumnName)).ToString("yyyy-MM-dd HH:mm:ss") & "'")

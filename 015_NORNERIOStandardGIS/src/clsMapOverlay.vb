@@ -455,9 +455,9 @@ Public Class clsMapOverlay
             If value = _IconFile Then Exit Property
 
             If Not value.Trim = "" Then
-                If Not IO.File.Exists(value) Then Exit Property
+                If Not System.IO.File.Exists(value) Then Exit Property
 
-                Dim ext = IO.Path.GetExtension(value).Trim.ToLower
+                Dim ext = System.IO.Path.GetExtension(value).Trim.ToLower
                 If ext = ".ico" OrElse
                ext = ".gif" OrElse
                ext = ".jpg" OrElse
@@ -810,7 +810,7 @@ Public Class clsMapOverlay
                 Return ImageCopy
 
             Else
-                If IO.File.Exists(IconFile) Then
+                If System.IO.File.Exists(IconFile) Then
 
                     ' Image.FromFile keeps the file open until the image is disposed. The Finally
                     ' block releases it once the scaled copy exists, so the icon file is not left

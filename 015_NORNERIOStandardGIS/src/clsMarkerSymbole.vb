@@ -15,10 +15,10 @@ Public NotInheritable Class clsMarkerSymbole
     Public Shared Function BildFuer(Art As NORNERIO.Standard.WebTile.Steuerung.Nadelart) As Image
         Select Case Art
             Case NORNERIO.Standard.WebTile.Steuerung.Nadelart.Blume_Ohne_Farbe
-                Return RessourcenFiles.GetImage(Global.NORNERIO.Standard.RessourcenFiles.eIcons32.iconKlee)
+                Return RessourcenFiles.GetImage(Global.NORNERIO.Standard.RessourcenFiles.eIcons32.Flower_White)
 
             Case NORNERIO.Standard.WebTile.Steuerung.Nadelart.Markierung_Klassisch
-                Return RessourcenFiles.GetImage(Global.NORNERIO.Standard.RessourcenFiles.eIcons32.koordinatennadel)
+                Return RessourcenFiles.GetImage(Global.NORNERIO.Standard.RessourcenFiles.eIcons32.LocationPin)
 
         End Select
         ' Marker kinds not listed above get Nothing, so they have no icon.

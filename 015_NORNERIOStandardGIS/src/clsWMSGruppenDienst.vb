@@ -731,7 +731,7 @@ Public Class clsWMSGruppenDienst
         Dim Anteile As List(Of udtLandanteil) = Flaechenanteile(AusschnittWGS84, Bundeslandkunde)
         Dim Land As eBundeslaender = MassgeblichesLand
         If Anteile.Count > 0 Then
-            If LandAusFundpunkt AndAlso Land <> eBundeslaender.Keins AndAlso Not Land = eBundeslaender.Ausland Then
+            If LandAusFundpunkt AndAlso Land <> eBundeslaender.Other_Region Then
                 Merke("Maßgebend ist das Land des Fundpunktes: " & clsGlobalFunctions.GetBundeslandName(Land) & " (grösster Flächenanteil: " & clsGlobalFunctions.GetBundeslandName(Anteile(0).Land) & " mit " & (Anteile(0).Anteil * 100).ToString("F0") & " %).")
             Else
                 Land = Anteile(0).Land
@@ -867,7 +867,7 @@ Public Class clsWMSGruppenDienst
                     Dim Punkt As New Coordinate(X, Y)
                     Dim Land As eBundeslaender = Bundeslandkunde.BundeslandFromPoint(Punkt, SRS)
                     Gesamt += 1
-                    If Land = eBundeslaender.Keins OrElse Land = eBundeslaender.Ausland Then
+                    If Land = eBundeslaender.Other_Region Then
 
                     ElseIf Zaehler.ContainsKey(Land) Then
                         Zaehler(Land) += 1
@@ -909,7 +909,7 @@ Public Class clsWMSGruppenDienst
         Dim Land As eBundeslaender = Dienst.Bundesland
         ' Federal services and services without a state count as covering once the section lies
         ' inside their box.
-        If Land = eBundeslaender.Bund OrElse Land = eBundeslaender.Keins Then Return True
+        If Land = eBundeslaender.Deutschland OrElse Land = eBundeslaender.Other_Region Then Return True
 
         Try
 

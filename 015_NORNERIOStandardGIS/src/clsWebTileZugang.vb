@@ -208,7 +208,7 @@ Public NotInheritable Class clsWebTileZugang
 
         Try
             ' Surrounding whitespace is removed before decrypting, matching the blank test above.
-            Return clsGlobalFunctions.Decrypt(Verschluesselt.Trim())
+            Return Components.clsGlobalFunctions.Decrypt(Verschluesselt.Trim())
         Catch
             ' Any decryption error yields "". Baue then uses the default password instead of
             ' failing.

@@ -841,7 +841,7 @@ Public Class clsXMLGeometry
             strLongitude = oNode.Attributes("lon").Value.Replace(".", ",")
             strLatitude = oNode.Attributes("lat").Value.Replace(".", ",")
             If IsNumber(strLongitude) AndAlso IsNumber(strLatitude) Then
-                oCoord = New Coordinate(CDbl_DE(strLongitude), CDbl_DE(strLatitude))
+                oCoord = New Coordinate(BaseClasses.clsGlobalFunctions.CDbl_DE(strLongitude), BaseClasses.clsGlobalFunctions.CDbl_DE(strLatitude))
 
                 oGeometryItem = New clsXMLGeometryItem
                 With oGeometryItem
@@ -897,7 +897,7 @@ Public Class clsXMLGeometry
             If IsNumber(strX) = False Then Return False
             If IsNumber(strY) = False Then Return False
 
-            oGeometry = Factory.CreatePoint(New Coordinate(CDbl_DE(strX), CDbl_DE(strY)))
+            oGeometry = Factory.CreatePoint(New Coordinate(BaseClasses.clsGlobalFunctions.CDbl_DE(strX), BaseClasses.clsGlobalFunctions.CDbl_DE(strY)))
             'Höhe?
             If strCoordinates.Length > 2 Then
                 strX = strCoordinates(2).Replace(".", ",")
@@ -1039,7 +1039,7 @@ Public Class clsXMLGeometry
                 strX = strCoordinate(0).Replace(".", ",")
                 strY = strCoordinate(1).Replace(".", ",")
                 If IsNumber(strX) And IsNumber(strY) Then
-                    oCoord = New Coordinate(CDbl_DE(strX), CDbl_DE(strY))
+                    oCoord = New Coordinate(BaseClasses.clsGlobalFunctions.CDbl_DE(strX), BaseClasses.clsGlobalFunctions.CDbl_DE(strY))
                     lstCoord.Add(oCoord)
                 End If
 
@@ -1109,7 +1109,7 @@ Public Class clsXMLGeometry
                 strX = strCoordinate(0).Replace(".", ",")
                 strY = strCoordinate(1).Replace(".", ",")
                 If IsNumber(strX) And IsNumber(strY) Then
-                    oCoord = New Coordinate(CDbl_DE(strX), CDbl_DE(strY))
+                    oCoord = New Coordinate(BaseClasses.clsGlobalFunctions.CDbl_DE(strX), BaseClasses.clsGlobalFunctions.CDbl_DE(strY))
                     lstCoord.Add(oCoord)
                 End If
                 'Höhe?
@@ -1268,7 +1268,7 @@ Public Class clsXMLGeometry
                                 strLongitude = oNodeAct2.Attributes("lon").Value.Replace(".", ",")
                                 strLatitude = oNodeAct2.Attributes("lat").Value.Replace(".", ",")
                                 If IsNumber(strLongitude) And IsNumber(strLatitude) Then
-                                    oCoord = New Coordinate(CDbl_DE(strLongitude), CDbl_DE(strLatitude))
+                                    oCoord = New Coordinate(BaseClasses.clsGlobalFunctions.CDbl_DE(strLongitude), BaseClasses.clsGlobalFunctions.CDbl_DE(strLatitude))
                                     lstCoordinates.Add(oCoord)
                                 End If
                             End If
@@ -1354,7 +1354,7 @@ Public Class clsXMLGeometry
                         strLongitude = oNodeAct.Attributes("lon").Value.Replace(".", ",")
                         strLatitude = oNodeAct.Attributes("lat").Value.Replace(".", ",")
                         If IsNumber(strLongitude) And IsNumber(strLatitude) Then
-                            oCoord = New Coordinate(CDbl_DE(strLongitude), CDbl_DE(strLatitude))
+                            oCoord = New Coordinate(BaseClasses.clsGlobalFunctions.CDbl_DE(strLongitude), BaseClasses.clsGlobalFunctions.CDbl_DE(strLatitude))
                             lstCoordinates.Add(oCoord)
                         End If
                     Case "name"

@@ -721,6 +721,21 @@ Public Enum eIcons32 As Integer
 	SQLite = 3427
 	BfN_2 = 3428
 
+	' Used by 013 UpdateManager and 027 Lizenzmanager; no picture exists for them (blank).
+	Download_Down_Blue_32 = 3429
+	Stop2_Red_32 = 3430
+	Folder_Favorites__Document_Blue_32 = 3431
+	Apply_Profile_Green_32 = 3432
+	Delete_Blue_32 = 3433
+	Shut_Down_White_32 = 3434
+	Folder_Database = 3435
+	Database_Key = 3436
+	Database = 3437
+	Inet_Proxy = 3438
+	Inet_Export = 3439
+	Inet_Import = 3440
+	Upload_File = 3441
+	Help = 3442
 End Enum
 
 ''' <summary>

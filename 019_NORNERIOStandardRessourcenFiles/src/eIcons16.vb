@@ -599,4 +599,22 @@ Public Enum eIcons16
     ''' 7703 belongs to no member in either enum.
     ''' </summary>
     BfN_2 = 7704
+    ' Used by 013 UpdateManager and 027 Lizenzmanager; no picture exists for them (blank).
+    Download_Down_Blue_16 = 7705
+    Stop2_Red_16 = 7706
+    Folder_Favorites__Document_Blue_16 = 7707
+    Apply_Profile_Green_16 = 7708
+    Delete_Blue_16 = 7709
+    Shut_Down_White_16 = 7710
+    Download_Complete_16 = 7711
+    Download_Actual_16 = 7712
+    Clipboard_Mail_Ok_16 = 7713
+    Table_Pivot = 7714
+    Link_Chain = 7715
+    DataBase_Ok = 7716
+    Inet_Proxy = 7717
+    Inet_Export = 7718
+    Inet_Import = 7719
+    Upload_File = 7720
+    Help = 7721
 End Enum

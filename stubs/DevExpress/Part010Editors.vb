@@ -457,7 +457,7 @@ Namespace DevExpress.XtraEditors
         Public Property StyleController As Object
         Public Property AutoSizeMode As LabelAutoSizeMode = LabelAutoSizeMode.Default
         Public Property LineVisible As Boolean
-        Public Property ImageAlignToText As Integer
+        Public Property ImageAlignToText As DevExpress.XtraEditors.ImageAlignToText
     End Class
 
     Public Enum LabelAutoSizeMode
@@ -651,7 +651,7 @@ Namespace DevExpress.XtraEditors
 
     ''' <summary>Date editor: text box holding a date; EditValue is a Date or Nothing.</summary>
     Partial Public Class DateEdit
-        Inherits ButtonEdit
+        Inherits PopupBaseEdit
         Public Sub New()
             MyBase.New(New TextBox, New Repository.RepositoryItemDateEdit)
             Properties.Buttons(0).Kind = DevExpress.XtraEditors.Controls.ButtonPredefines.Combo
@@ -697,11 +697,15 @@ Namespace DevExpress.XtraEditors
 
     ''' <summary>Combo editor: hosts a WinForms ComboBox; Properties.Items are its items.</summary>
     Partial Public Class ComboBoxEdit
-        Inherits ButtonEdit
+        Inherits PopupBaseEdit
         Public Sub New()
             MyBase.New(New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDown}, New Repository.RepositoryItemComboBox)
             Properties.Buttons(0).Kind = DevExpress.XtraEditors.Controls.ButtonPredefines.Combo
             AddHandler Combo.SelectedIndexChanged, Sub(o, e) RaiseEvent SelectedIndexChanged(Me, e)
+            ' A refused QueryPopUp closes the list again as soon as it opens.
+            AddHandler Combo.DropDown, Sub(o, e)
+                                           If Not PopupAllowed() Then Combo.BeginInvoke(New Action(Sub() Combo.DroppedDown = False))
+                                       End Sub
         End Sub
         Private ReadOnly Property Combo As ComboBox
             Get
@@ -750,7 +754,7 @@ Namespace DevExpress.XtraEditors
             End Set
         End Property
         Public Sub ShowPopup()
-            Combo.DroppedDown = True
+            If PopupAllowed() Then Combo.DroppedDown = True
         End Sub
         Public Sub ClosePopup()
             Combo.DroppedDown = False
@@ -785,7 +789,6 @@ Namespace DevExpress.Utils.Menu
 
     Partial Public Class DXMenuCheckItem
         Inherits DXMenuItem
-        Public Property Checked As Boolean
     End Class
 
     Partial Public Class DXSubMenuItem
@@ -798,15 +801,27 @@ Namespace DevExpress.Utils.Menu
         ''' <summary>Shows the items as a WinForms context menu.</summary>
         Public Sub ShowPopup(control As Control, pos As Point)
             Dim cms As New ContextMenuStrip
-            For Each it In Items
-                If Not it.Visible Then Continue For
-                If it.BeginGroup AndAlso cms.Items.Count > 0 Then cms.Items.Add(New ToolStripSeparator)
-                Dim mi = CType(cms.Items.Add(it.Caption), ToolStripMenuItem)
-                mi.Enabled = it.Enabled
-                Dim captured = it
-                AddHandler mi.Click, Sub() captured.PerformClick()
-            Next
+            FillItems(cms.Items, Items)
             cms.Show(control, pos)
+        End Sub
+
+        Private Shared Sub FillItems(target As ToolStripItemCollection, source As List(Of DXMenuItem))
+            For Each it In source
+                If Not it.Visible Then Continue For
+                If it.BeginGroup AndAlso target.Count > 0 Then target.Add(New ToolStripSeparator)
+                Dim mi As New ToolStripMenuItem(it.Caption) With {.Enabled = it.Enabled, .ShortcutKeys = it.Shortcut, .Image = it.ImageOptions.Image}
+                If it.SuperTip IsNot Nothing Then mi.ToolTipText = it.SuperTip.ToString()
+                Dim captured = it
+                Dim check = TryCast(it, DXMenuCheckItem)
+                If check IsNot Nothing Then mi.Checked = check.Checked
+                Dim subMenu = TryCast(it, DXSubMenuItem)
+                If subMenu IsNot Nothing Then FillItems(mi.DropDownItems, subMenu.Items)
+                AddHandler mi.Click, Sub()
+                                         If check IsNot Nothing Then check.Checked = Not check.Checked
+                                         captured.PerformClick()
+                                     End Sub
+                target.Add(mi)
+            Next
         End Sub
     End Class
 

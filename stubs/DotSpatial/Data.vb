@@ -185,7 +185,7 @@ Namespace DotSpatial.Data
         Property Fid As Integer
     End Interface
 
-    Public Class Feature
+    Partial Public Class Feature
         Implements IFeature
 
         Public Property Geometry As Geometry Implements IFeature.Geometry
@@ -277,7 +277,7 @@ Namespace DotSpatial.Data
     End Interface
 
     ''' <summary>Features with attributes and a projection; shapefiles go through NetTopologySuite.</summary>
-    Public Class FeatureSet
+    Partial Public Class FeatureSet
         Implements IFeatureSet
 
         Private _features As FeatureList

@@ -20,6 +20,7 @@ Namespace ComponentFactory.Krypton.Toolkit
         GridListContentSheet = 26
         HeaderPrimary = 27
         FormMain = 28
+        GridBackgroundSparkle = 29
     End Enum
 
     Public Enum PaletteState

@@ -400,7 +400,7 @@ Namespace ComponentFactory.Krypton.Ribbon
                 For Each oGroup As KryptonRibbonGroup In oTab.Groups
                     If Not oGroup.Visible Then Continue For
                     Dim box As New GroupBox With {.Text = (oGroup.TextLine1 & " " & oGroup.TextLine2).Trim, .AutoSize = True, .AutoSizeMode = AutoSizeMode.GrowAndShrink}
-                    Dim inner As New FlowLayoutPanel With {.Dock = DockStyle.Fill, .AutoSize = True, .WrapContents = False, .Location = New Point(3, 16)}
+                    Dim inner As New FlowLayoutPanel With {.AutoSize = True, .AutoSizeMode = AutoSizeMode.GrowAndShrink, .WrapContents = False, .Location = New Point(6, 16)}
                     For Each oContainer As KryptonRibbonGroupContainer In oGroup.Items
                         If Not oContainer.Visible Then Continue For
                         Dim items As KryptonRibbonGroupItemCollection = Nothing

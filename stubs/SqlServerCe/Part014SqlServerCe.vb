@@ -142,7 +142,7 @@ Namespace System.Data.SqlServerCe
         End Sub
     End Class
 
-    Public Class SqlCeParameterCollection
+    Partial Public Class SqlCeParameterCollection
         Inherits DbParameterCollection
         Private ReadOnly _Items As New List(Of SqlCeParameter)
 

@@ -84,8 +84,14 @@ Namespace UpdateServiceStandIn
             Next
             t.Columns.Add("MessageIfReady", GetType(Boolean))
 
-            Dim dir As String = Path.Combine(_Root, If(appName, ""))
-            If appName = "" OrElse appName.IndexOfAny(Path.GetInvalidFileNameChars) >= 0 OrElse Not Directory.Exists(dir) Then Return ds
+            ' Application names are matched without regard to case (the registry keeps key names in any case).
+            Dim dir As String = Nothing
+            If appName <> "" Then
+                For Each d As String In Directory.GetDirectories(_Root)
+                    If String.Equals(Path.GetFileName(d), appName, StringComparison.OrdinalIgnoreCase) Then dir = d
+                Next
+            End If
+            If dir Is Nothing Then Return ds
 
             Dim bestFile As String = Nothing
             Dim bestVersion As Version = Nothing
@@ -98,7 +104,7 @@ Namespace UpdateServiceStandIn
             Next
             If bestFile Is Nothing Then Return ds
 
-            t.Rows.Add("ftp://localhost:" & FtpPort, UserName, Password, "/" & appName & "/", Path.GetFileName(bestFile),
+            t.Rows.Add("ftp://localhost:" & FtpPort, UserName, Password, "/" & Path.GetFileName(dir) & "/", Path.GetFileName(bestFile),
                        bestVersion.ToString, ExecutableIn(bestFile), File.Exists(Path.Combine(dir, "MessageIfReady")))
             Return ds
         End Function

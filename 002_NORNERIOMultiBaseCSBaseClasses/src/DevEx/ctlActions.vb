@@ -124,7 +124,7 @@ Namespace DevEx
             ' A blank stored GUID is replaced by Guid.Empty in standard format, so the combo
             ' always receives a formatted GUID string.
             If (tGUID.Trim = "") Then
-                tGUID = clsGlobalFunctions.FormatGUID_Std((Guid.Empty.ToString))
+                tGUID = Standard.Components.clsGlobalFunctions.FormatGUID_Std((Guid.Empty.ToString))
             End If
 
             ' The list table is bound only when there is none yet or its dataset is not cached.
@@ -147,7 +147,7 @@ Namespace DevEx
 
             tGUID = _ActionSettings.GUID_DefaultBestimmer
             If (tGUID.Trim = "") Then
-                tGUID = clsGlobalFunctions.FormatGUID_Std((Guid.Empty.ToString))
+                tGUID = Standard.Components.clsGlobalFunctions.FormatGUID_Std((Guid.Empty.ToString))
             End If
             ' The Bestimmer list is drawn from the Beobachter dataset.
             If ((cboDefaultBestimmer.DataTable Is Nothing) Or (Not Me.App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Beobachter))) Then
@@ -168,7 +168,7 @@ Namespace DevEx
 
             tGUID = _ActionSettings.GUID_DefaultHerkunft
             If (tGUID.Trim = "") Then
-                tGUID = clsGlobalFunctions.FormatGUID_Std((Guid.Empty.ToString))
+                tGUID = Standard.Components.clsGlobalFunctions.FormatGUID_Std((Guid.Empty.ToString))
             End If
             If ((cboDefaultHerkunft.DataTable Is Nothing) Or (Not Me.App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Herkunft))) Then
                 tWerte.Clear()
@@ -315,11 +315,11 @@ Namespace DevEx
             MerkeAenderung()
 
             If (Sender Is cboDefaultBeobachter) Then
-                _ActionSettings.GUID_DefaultBeobachter = CStr(clsGlobalFunctions.NZ(cboDefaultBeobachter.Value, ""))
+                _ActionSettings.GUID_DefaultBeobachter = CStr(Standard.Components.clsGlobalFunctions.NZ(cboDefaultBeobachter.Value, ""))
             ElseIf (Sender Is cboDefaultHerkunft) Then
-                _ActionSettings.GUID_DefaultHerkunft = CStr(clsGlobalFunctions.NZ(cboDefaultHerkunft.Value, ""))
+                _ActionSettings.GUID_DefaultHerkunft = CStr(Standard.Components.clsGlobalFunctions.NZ(cboDefaultHerkunft.Value, ""))
             ElseIf (Sender Is cboDefaultBestimmer) Then
-                _ActionSettings.GUID_DefaultBestimmer = CStr(clsGlobalFunctions.NZ(cboDefaultBestimmer.Value, ""))
+                _ActionSettings.GUID_DefaultBestimmer = CStr(Standard.Components.clsGlobalFunctions.NZ(cboDefaultBestimmer.Value, ""))
             ElseIf (Sender Is txtDefaultQuelle) Then
                 _ActionSettings.DefaultQuelle = txtDefaultQuelle.Value
             ElseIf (Sender Is cboDefaultFlagService) Then
@@ -336,9 +336,9 @@ Namespace DevEx
             ElseIf (Sender Is txtMaxPictureHeight) Then
                 _ActionSettings.MaxPictureHeight = Bildmass(txtMaxPictureHeight, _ActionSettings.MaxPictureHeight)
             ElseIf (Sender Is cboPictureFormat) Then
-                _ActionSettings.PictureExtension = CStr(clsGlobalFunctions.NZ(cboPictureFormat.Value, ""))
+                _ActionSettings.PictureExtension = CStr(Standard.Components.clsGlobalFunctions.NZ(cboPictureFormat.Value, ""))
             ElseIf (Sender Is cboShapeField) Then
-                _ActionSettings.ShapeInfoField = CStr(clsGlobalFunctions.NZ(cboShapeField.Value, ""))
+                _ActionSettings.ShapeInfoField = CStr(Standard.Components.clsGlobalFunctions.NZ(cboShapeField.Value, ""))
             ElseIf (Sender Is txtShapeFile) Then
                 _ActionSettings.ShapeInfoFilePath = txtShapeFile.Value
             ElseIf (Sender Is cboShapeInfoStandardField) Then

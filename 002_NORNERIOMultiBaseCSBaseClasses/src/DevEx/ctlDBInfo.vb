@@ -224,7 +224,7 @@ Public Class ctlDBInfo
             Infos = App.NetObjects.Access.GetDataBaseInfo(App.Database.OLEDBConnection, "MultiBaseCS", App.Database.OLEDBTransaction)
             ' Any DBMS value other than the three listed adds no management-system rows here.
             Select Case App.Database.DBMS
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSAccess
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess
                     If Infos.DataBaseManagementsystem IsNot Nothing Then
                         .Refresh() : System.Windows.Forms.Application.DoEvents()
                         .AddRow("Datenbankmanagementsystem", Infos.DataBaseManagementsystem, True, cKategorieDBMSAccess, "Verwendetes Datenbankmanagementsystem", True)
@@ -240,7 +240,7 @@ Public Class ctlDBInfo
                     .Refresh() : System.Windows.Forms.Application.DoEvents()
                     .AddRow("Dateiname der Datenbank", System.IO.Path.GetFileName(App.NetObjects.Access.GetFileName(App.Database.OLEDBConnection)), True, cKategorieDBMSAccess, "Dateiname der Datenbank", True)
 
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSSQLServer, NORNERIO.Standard.BaseClasses.Enums.eDBMS.OracleDB
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
                     If Infos.DataBaseManagementsystem IsNot Nothing Then
                         .Refresh() : System.Windows.Forms.Application.DoEvents()
                         .AddRow("Datenbankmanagementsystem", Infos.DataBaseManagementsystem, True, cKategorieDBMS, "Verwendetes Datenbankmanagementsystem", True)
@@ -524,7 +524,7 @@ Public Class ctlDBInfo
         Dim Deaktiviert As Boolean
 
         Select Case App.Database.DBMS
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSSQLServer
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                 ' The inner join keeps only triggers whose parent_id matches a row in sys.objects.
                 ' Database-level triggers have parent_id 0, so they are not listed.
                 strSQL = "SELECT sys.triggers.name AS TriggerName, sys.triggers.is_disabled, sys.objects.name AS TableName " &
@@ -550,7 +550,7 @@ Public Class ctlDBInfo
 
                 End If
 
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.OracleDB
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
 
                 ' USER_TRIGGERS lists only the triggers owned by the schema of the current
                 ' connection.

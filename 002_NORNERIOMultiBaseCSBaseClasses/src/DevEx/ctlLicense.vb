@@ -508,7 +508,7 @@ Public Class ctlLicense
                         ' ConnectionDataBase as the database name or the schema. Any other DBMS
                         ' shows the host only.
                         Select Case Me.App.License_DataBase.DBMS
-                            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLServer
+                            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                                 dr = dt.Rows.Add()
                                 With dr
                                     .Item("Beschreibung") = "Server-Instanz der Lizenzdatenbank"
@@ -520,7 +520,7 @@ Public Class ctlLicense
                                     .Item("Beschreibung") = "Name der Lizenzdatenbank"
                                     .Item("Wert") = Me.App.License_DataBase.ConnectionDataBase
                                 End With
-                            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle
+                            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
                                 dr = dt.Rows.Add()
                                 With dr
                                     .Item("Beschreibung") = "SID der Lizenzdatenbank"

@@ -334,7 +334,7 @@ Public Class ctlMapCache
             ' Only PostgreSQL needs the quoted mixed-case names.
             Dim strDBMS As eDBMS = App.NetObjects.Access.DBMS(App.Map.Map_Cache_Connection)
             Select Case strDBMS
-                Case eDBMS.PostgreSql
+                Case eDBMS.ePostGreSQL
                     ' Caption and MaxKachelalter are placeholder columns that the loop below fills
                     ' in. MIN(Type) only carries the group key into the result.
                     strSQL = "SELECT '' AS Caption, COUNT(*) AS Tiles, MIN(""InsertDate"") AS Min_InsertDate, 0 AS MaxKachelalter, MIN(""Type"") AS Type FROM ""GMapNETcache"" GROUP BY ""Type"""

@@ -316,8 +316,8 @@ Public Class clsImporteList
         ' MaxItems above 0 applies a limit, so 0 and negative values return all rows.
         If _MaxItems > 0 Then
             Select Case _App.Database.DBMS
-                Case Enums.eDBMS.SQLServer,
-                    Enums.eDBMS.SQLServerCE
+                Case Enums.eDBMS.eSQLServer,
+                    Enums.eDBMS.eSQLServerCompact
                     sbSql.Append("TOP " & _MaxItems & " ")
             End Select
         End If
@@ -356,7 +356,7 @@ Public Class clsImporteList
 
         If _MaxItems > 0 Then
             Select Case _App.Database.DBMS
-                Case Enums.eDBMS.Oracle
+                Case Enums.eDBMS.eOracle
                     If sbWhere.Length > 0 Then sbWhere.Append(" AND ")
                     sbWhere.Append("ROWNUM <= " & _MaxItems)
             End Select
@@ -370,7 +370,7 @@ Public Class clsImporteList
         sbSql.Append(" ORDER BY DateImport DESC, DateFile DESC, FileName")
         If _MaxItems > 0 Then
             Select Case _App.Database.DBMS
-                Case Enums.eDBMS.MySQL
+                Case Enums.eDBMS.eMySQL
                     sbSql.Append(" LIMIT " & _MaxItems)
             End Select
         End If
@@ -385,8 +385,8 @@ Public Class clsImporteList
         Next
         ' Flag fields are post-processed only for Oracle and MySQL.
         Select Case _App.Database.DBMS
-            Case Enums.eDBMS.Oracle,
-                Enums.eDBMS.MySQL
+            Case Enums.eDBMS.eOracle,
+                Enums.eDBMS.eMySQL
                 _App.NetObjects.Functions.UpdateDataBaseFlagFields(_Dataset, "Flag_Commit", Nothing)
         End Select
     End Sub

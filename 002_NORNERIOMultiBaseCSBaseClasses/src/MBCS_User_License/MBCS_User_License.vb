@@ -478,9 +478,9 @@ Namespace MBCS_User_License
         ''' parameter, so changing the spelling here changes what the service receives.
         ''' </summary>
         <System.Web.Services.Protocols.SoapDocumentMethodAttribute("https://service.example/MBCS_User_License/v3/MBCS_User_License.asmx/Session_LogIn", RequestNamespace:="https://service.example/MBCS_User_License/v3/MBCS_User_License.asmx", ResponseNamespace:="https://service.example/MBCS_User_License/v3/MBCS_User_License.asmx", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>
-        Public Function Session_LogIn(ByVal AccessToken As String, ByVal AppType As Integer, ByVal MaschineName As String, ByVal OSUserName As String) As MBCS_Session_License_Data
+        Public Function Session_LogIn(ByVal AccessToken As String, ByVal AppType As Integer, ByVal MaschineName As String, ByVal OSUserName As String) As Vertraege.MBCS_Session_License_Data
             Dim results() As Object = Me.Invoke("Session_LogIn", New Object() {AccessToken, AppType, MaschineName, OSUserName})
-            Return CType(results(0), MBCS_Session_License_Data)
+            Return CType(results(0), Vertraege.MBCS_Session_License_Data)
         End Function
 
         Public Overloads Sub Session_LogInAsync(ByVal AccessToken As String, ByVal AppType As Integer, ByVal MaschineName As String, ByVal OSUserName As String)
@@ -590,9 +590,9 @@ Namespace MBCS_User_License
         ''' String without any format check.
         ''' </summary>
         <System.Web.Services.Protocols.SoapDocumentMethodAttribute("https://service.example/MBCS_User_License/v3/MBCS_User_License.asmx/HasLicense", RequestNamespace:="https://service.example/MBCS_User_License/v3/MBCS_User_License.asmx", ResponseNamespace:="https://service.example/MBCS_User_License/v3/MBCS_User_License.asmx", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>
-        Public Function HasLicense(ByVal AccessToken As String, ByVal GUID_Application As String, ByVal AppType As Integer, ByVal MaschineName As String) As MBCS_User_License_Data
+        Public Function HasLicense(ByVal AccessToken As String, ByVal GUID_Application As String, ByVal AppType As Integer, ByVal MaschineName As String) As Vertraege.MBCS_User_License_Data
             Dim results() As Object = Me.Invoke("HasLicense", New Object() {AccessToken, GUID_Application, AppType, MaschineName})
-            Return CType(results(0), MBCS_User_License_Data)
+            Return CType(results(0), Vertraege.MBCS_User_License_Data)
         End Function
 
         Public Overloads Sub HasLicenseAsync(ByVal AccessToken As String, ByVal GUID_Application As String, ByVal AppType As Integer, ByVal MaschineName As String)

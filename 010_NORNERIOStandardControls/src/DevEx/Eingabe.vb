@@ -112,6 +112,7 @@ Public Class Eingabe
     Public Enum eCheckListItemsMode
         CancelEvent = 1
         UseFirst = 2
+        kein_Check = 3
     End Enum
 
     ''' <summary>

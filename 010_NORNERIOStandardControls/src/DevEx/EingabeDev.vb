@@ -1986,7 +1986,7 @@ Public Class EingabeDev
                 ' The current text is passed as the starting file or folder of the dialog.
                 InitialDirectory = txtEingabe.Text
             Case eType.FileSave
-                DialogType = Eingabe.eDialogType.OpenSaveDialog
+                DialogType = Eingabe.eDialogType.SaveFileDialog
                 FileFilter = FileDialog_FileFilter
                 FilterIndex = FileDialog_FilterIndex
                 InitialDirectory = txtEingabe.Text

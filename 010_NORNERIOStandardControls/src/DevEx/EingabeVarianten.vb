@@ -24,6 +24,18 @@ Namespace DevEx
             MyBase.New()
             Type = eType.DropDown
         End Sub
+
+        ''' <summary>
+        ''' Freie Eingabe neben der Liste erlaubt (Typ DropDown); sonst nur Auswahl aus der Liste (DropDownList).
+        ''' </summary>
+        Public Property FreieEingabe As Boolean
+            Get
+                Return Type = eType.DropDown
+            End Get
+            Set(value As Boolean)
+                Type = If(value, eType.DropDown, eType.DropDownList)
+            End Set
+        End Property
     End Class
 
     ''' <summary>

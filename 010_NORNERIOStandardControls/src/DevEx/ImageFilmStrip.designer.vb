@@ -46,7 +46,7 @@ Partial Class ImageFilmStrip
         GalleryControl.Gallery.DrawImageBackground = False
         GalleryControl.Gallery.Groups.Add(GalleryGroup)
         GalleryControl.Gallery.ItemCheckMode = DevExpress.XtraBars.Ribbon.Gallery.ItemCheckMode.SingleCheck
-        GalleryControl.Gallery.ItemImageLayout = DevExpress.Utils.Drawing.ImageLayoutMode.ZoomInside
+        GalleryControl.Gallery.ItemImageLayout = DevExpress.Utils.ImageLayoutMode.ZoomInside
         GalleryControl.Gallery.Orientation = Orientation.Horizontal
         GalleryControl.Gallery.RowCount = 1
         GalleryControl.Gallery.ShowGroupCaption = False

@@ -119,7 +119,7 @@ Public Partial Class ImageFilmStrip
 
 #Region " Public Functions / Subs "
 
-    <ComponentModel.Browsable(False)>
+    <System.ComponentModel.Browsable(False)>
     Public ReadOnly Property PageSelectorVisible() As Boolean
         Get
             Return False
@@ -163,21 +163,21 @@ Public Partial Class ImageFilmStrip
         End Set
     End Property
 
-    <ComponentModel.Browsable(False)>
+    <System.ComponentModel.Browsable(False)>
     Public ReadOnly Property SelectedImageID() As Integer
         Get
             Return _SelectedImageID
         End Get
     End Property
 
-    <ComponentModel.Browsable(False)>
+    <System.ComponentModel.Browsable(False)>
     Public ReadOnly Property SelectedImage() As Drawing.Image
         Get
             Return _SelectedImage
         End Get
     End Property
 
-    <ComponentModel.Browsable(False)>
+    <System.ComponentModel.Browsable(False)>
     Public ReadOnly Property NumImages() As Integer
         Get
             Return _Images.Count
@@ -604,8 +604,8 @@ Public Partial Class ImageFilmStrip
 
         _MnuSave = CreateMenuItem("Bild &speichern unter...", CMNU_SAVE_IMAGE, oRes.GetImage(RessourcenFiles.eIcons16.Save), oRes.GetImage(RessourcenFiles.eIcons32.Save))
 
-        _MnuUpload = CreateMenuItem("Bild auf Webserver &hochladen", CMNU_UPLOAD_IMAGE, oRes.GetImage(RessourcenFiles.eIcons16.Up), Nothing)
-        _MnuDownload = CreateMenuItem("Bild von Webserver &herunterladen", CMNU_DOWNLOAD_IMAGE, oRes.GetImage(RessourcenFiles.eIcons16.Down), Nothing)
+        _MnuUpload = CreateMenuItem("Bild auf Webserver &hochladen", CMNU_UPLOAD_IMAGE, oRes.GetImage(RessourcenFiles.eIcons16.Upload), Nothing)
+        _MnuDownload = CreateMenuItem("Bild von Webserver &herunterladen", CMNU_DOWNLOAD_IMAGE, oRes.GetImage(RessourcenFiles.eIcons16.Download), Nothing)
 
         _MnuDelete = CreateMenuItem("Bild &löschen", CMNU_DELETE_IMAGE, oRes.GetImage(RessourcenFiles.eIcons16.Delete), oRes.GetImage(RessourcenFiles.eIcons32.Delete))
         _MnuEditData = CreateMenuItem("&Eintrag bearbeiten...", CMNU_EDIT_DATA_IMAGE, Nothing, Nothing)

@@ -215,7 +215,7 @@ Namespace DevEx
 
 #Region "Zeichnung"
 
-        Protected Overrides Function CreateContainerInfo() As DevExpress.XtraEditors.Drawing.SplitContainerViewInfo
+        Protected Overrides Function CreateContainerInfo() As DevExpress.XtraEditors.SplitContainerViewInfo
 
             ' Supplies the view info that returns the configured splitter width.
             Return New Teileransicht(Me)
@@ -328,7 +328,7 @@ Namespace DevEx
         End Sub
 
         Private NotInheritable Class Teileransicht
-            Inherits DevExpress.XtraEditors.Drawing.SplitContainerViewInfo
+            Inherits DevExpress.XtraEditors.SplitContainerViewInfo
 
             Public Sub New(ByVal Behaelter As SplitContainerControl)
                 MyBase.New(Behaelter)

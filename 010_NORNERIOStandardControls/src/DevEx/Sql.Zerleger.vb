@@ -221,7 +221,7 @@ Public Class SqlZerleger
                 End While
                 ' A length of one means only the @ itself was read. Anything longer, including a
                 ' bare @@, counts as a variable.
-                Ablegen(Ergebnis, Anfang, Stelle, If(Stelle - Anfang > 1, eSqlLexem.Variable, eSqlLexem.Operatorzeichen))
+                Ablegen(Ergebnis, Anfang, Stelle, If(Stelle - Anfang > 1, eSqlLexem.Parameter, eSqlLexem.Operatorzeichen))
                 Continue While
             End If
 

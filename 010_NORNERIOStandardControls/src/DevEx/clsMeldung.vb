@@ -231,7 +231,7 @@ Namespace DevEx
         ''' <param name="Text">Text der zugehörigen Meldung (wird als Ursache mitgegeben)</param>
         Friend Shared Sub OhneDesktopAbbrechen(Text As String)
             ' UserInteractive is false when no desktop is available, so only that case throws.
-            If SystemInformation.UserInteractive Then Return
+            If SystemInformation.UserInteractive OrElse (If(Environment.GetEnvironmentVariable("DISPLAY"), "") <> "") Then Return
             Throw New InvalidOperationException(If(Text, ""))
         End Sub
 

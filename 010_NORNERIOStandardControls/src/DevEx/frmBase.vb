@@ -176,7 +176,7 @@ Public Class frmBase
     Fussleiste.LabelToolTip = Baustein
     If (Baustein <> "") Then
       ' The lock image is loaded once and shared by all forms.
-      If (_Schloss Is Nothing) Then _Schloss = New NORNERIO.Standard.RessourcenFiles.clsRessourcen().GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.sm16_Verschlossen)
+      If (_Schloss Is Nothing) Then _Schloss = New NORNERIO.Standard.RessourcenFiles.clsRessourcen().GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Lock)
       Fussleiste.LabelImage = _Schloss
     Else
       Fussleiste.LabelImage = Nothing
@@ -343,10 +343,15 @@ Public Class frmBase
     ' handle.
     If _ErstmalsGezeichnet OrElse Not Visible OrElse Not IsHandleCreated Then Return
     _ErstmalsGezeichnet = True
+    Try
     RedrawWindow(Handle,
                IntPtr.Zero,
                IntPtr.Zero,
                RDW_INVALIDATE Or RDW_ERASE Or RDW_ALLCHILDREN Or RDW_UPDATENOW)
+    Catch ex As Exception When TypeOf ex Is DllNotFoundException OrElse TypeOf ex Is EntryPointNotFoundException
+      ' ohne user32 (Mono): neu zeichnen über WinForms
+      Refresh()
+    End Try
   End Sub
 
   Protected Overrides Sub OnClientSizeChanged(e As EventArgs)

@@ -33,7 +33,7 @@ Partial Class frmInput
         Me.LayoutControlItemControl = New DevExpress.XtraLayout.LayoutControlItem()
         Me.LayoutControlItemComboBox = New DevExpress.XtraLayout.LayoutControlItem()
         Me.LayoutControlItemMemo = New DevExpress.XtraLayout.LayoutControlItem()
-        Me.FormFooter = New NORNERIO.Standard.Controls.FormFooter()
+        Me.FormFooter = New NORNERIO.Standard.Controls.DevEx.FormFooter()
         CType(Me.LayoutControl, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.LayoutControl.SuspendLayout()
         CType(Me.txtValueText, System.ComponentModel.ISupportInitialize).BeginInit()

@@ -366,13 +366,13 @@ Partial Public Class clsAccess
         For Each col As DataColumn In DataTable.Columns
             If col.ColumnName.Trim.ToUpper.StartsWith("GUID_") Then
                 For Each row As DataRow In DataTable.Rows
-                    OracleField = FormatGUID(NZ(row(col.ColumnName), "").ToString, Enums.eDBMS.eOracle, ",", True).Replace("'", "").Trim
+                    OracleField = FormatGUID(NZ(row(col.ColumnName), "").ToString, BaseClasses.Enums.eDBMS.eOracle, ",", True).Replace("'", "").Trim
                     ' When the formatted value, with quotes removed, reads NULL, DBNull is stored
                     ' instead of that text.
                     If OracleField.Trim.ToUpper = "NULL" Then
                         row(col.ColumnName) = DBNull.Value
                     Else
-                        row(col.ColumnName) = FormatGUID(NZ(row(col.ColumnName), "").ToString, Enums.eDBMS.eOracle, ",", True).Replace("'", "").Trim
+                        row(col.ColumnName) = FormatGUID(NZ(row(col.ColumnName), "").ToString, BaseClasses.Enums.eDBMS.eOracle, ",", True).Replace("'", "").Trim
                     End If
 
 

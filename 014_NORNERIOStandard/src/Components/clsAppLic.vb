@@ -629,12 +629,12 @@ nochmal:
 
         ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
 
-        If clsGlobalFunctions.CheckWebConnection(Proxy, "https://www.google.de") = False Then Return OnlineLicStat.eNoConnection
+        If clsGlobalFunctions.CheckWebConnection(Proxy, ActLic.Url) = False Then Return OnlineLicStat.eNoConnection
         MAC = SysI.MacAdressen
         Winpid = SysI.WinProductID
         Try
           ActLic.Proxy = Proxy.Proxy
-          ActLic.Url = "https://service.melrevik.de/AppActivate_V4.asmx"
+          ActLic.Url = My.Settings.AK_Standard_Components_AppActivate_AppActivate
         Catch
 
         End Try

@@ -1052,7 +1052,7 @@ Public Class clsControls
       ' GetValueNames returns a separate array, so deleting values inside the loop does not
       ' disturb the enumeration.
       Dim arrValueNames As String() = dialogKey.GetValueNames
-      For Each val In arrValueNames
+      For Each val As String In arrValueNames
         ' Matching is by prefix only. Resetting "App" also removes entries written for an AppTitle
         ' such as "AppX", because "zennoDex_AppX_..." starts with "zennoDex_App".
         If val.StartsWith("zennoDex_" & AppTitle) Then dialogKey.DeleteValue(val)

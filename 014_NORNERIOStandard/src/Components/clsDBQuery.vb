@@ -42,14 +42,14 @@ Public Class clsDBQuery
             ' Only the typed connection that matches the provider stays set. Existing commands and
             ' transactions are not rebuilt, so call InitQuery after changing the connection.
             Select Case _Acc.ProviderType(_Connection)
-                Case eProviderType.OEDB
+                Case eProviderType.OleDb
                     _ConnOLEDB = TryCast(_Connection, OleDb.OleDbConnection)
                     _ConnSQL = Nothing
                     _ConnSQLCE = Nothing
                     _ConnOracle = Nothing
                     _ConnNpgsql = Nothing
 
-                Case eProviderType.SQLProvider
+                Case eProviderType.SQLClient
                     _ConnSQL = TryCast(_Connection, SqlClient.SqlConnection)
                     _ConnOLEDB = Nothing
                     _ConnSQLCE = Nothing
@@ -84,8 +84,8 @@ Public Class clsDBQuery
     Public Property Transaction As Object
         Get
             Select Case _Acc.ProviderType(_Connection)
-                Case eProviderType.OEDB : Return _TransOLEDB
-                Case eProviderType.SQLProvider : Return _TransSQL
+                Case eProviderType.OleDb : Return _TransOLEDB
+                Case eProviderType.SQLClient : Return _TransSQL
                 Case eProviderType.SqlServerCe : Return _TransSQLCE
                 Case eProviderType.OracleClient : Return _TransOracle
                 Case eProviderType.Npgsql : Return _TransNpgsql
@@ -96,8 +96,8 @@ Public Class clsDBQuery
             ' A value of the wrong type, including Nothing, is ignored and the old transaction
             ' stays. Setting Nothing does not clear it.
             Select Case _Acc.ProviderType(_Connection)
-                Case eProviderType.OEDB : If TypeOf (value) Is OleDb.OleDbTransaction Then _TransOLEDB = DirectCast(value, OleDb.OleDbTransaction)
-                Case eProviderType.SQLProvider : If TypeOf (value) Is SqlClient.SqlTransaction Then _TransSQL = DirectCast(value, SqlClient.SqlTransaction)
+                Case eProviderType.OleDb : If TypeOf (value) Is OleDb.OleDbTransaction Then _TransOLEDB = DirectCast(value, OleDb.OleDbTransaction)
+                Case eProviderType.SQLClient : If TypeOf (value) Is SqlClient.SqlTransaction Then _TransSQL = DirectCast(value, SqlClient.SqlTransaction)
                 Case eProviderType.SqlServerCe : If TypeOf (value) Is SqlServerCe.SqlCeTransaction Then _TransSQLCE = DirectCast(value, SqlServerCe.SqlCeTransaction)
                 Case eProviderType.OracleClient : If TypeOf (value) Is Oracle.ManagedDataAccess.Client.OracleTransaction Then _TransOracle = DirectCast(value, Oracle.ManagedDataAccess.Client.OracleTransaction)
                 Case eProviderType.Npgsql : If TypeOf (value) Is Npgsql.NpgsqlTransaction Then _TransNpgsql = DirectCast(value, Npgsql.NpgsqlTransaction)
@@ -110,8 +110,8 @@ Public Class clsDBQuery
             Select Case _Acc.ProviderType(_Connection)
                 ' This throws if InitQuery has not run or the command was already executed. An
                 ' unknown provider yields "".
-                Case eProviderType.OEDB : Return _QueryOLEDB.CommandText
-                Case eProviderType.SQLProvider : Return _QuerySQL.CommandText
+                Case eProviderType.OleDb : Return _QueryOLEDB.CommandText
+                Case eProviderType.SQLClient : Return _QuerySQL.CommandText
                 Case eProviderType.SqlServerCe : Return _QuerySQLCE.CommandText
                 Case eProviderType.OracleClient : Return _QueryOracle.CommandText
                 Case eProviderType.Npgsql : Return _QueryNpgsql.CommandText
@@ -129,7 +129,7 @@ Public Class clsDBQuery
         _Connection = Connection
         Select Case _Acc.ProviderType(_Connection)
 
-            Case eProviderType.OEDB
+            Case eProviderType.OleDb
                 _ConnOLEDB = TryCast(_Connection, OleDb.OleDbConnection)
                 _ConnSQL = Nothing 'Andere _Conn auf Nothing setzen!
                 _ConnSQLCE = Nothing
@@ -138,7 +138,7 @@ Public Class clsDBQuery
 
                 If TypeOf (Transaction) Is OleDb.OleDbTransaction Then _TransOLEDB = DirectCast(Transaction, OleDb.OleDbTransaction)
 
-            Case eProviderType.SQLProvider
+            Case eProviderType.SQLClient
                 _ConnSQL = TryCast(_Connection, SqlClient.SqlConnection)
                 _ConnOLEDB = Nothing
                 _ConnSQLCE = Nothing
@@ -182,12 +182,12 @@ Public Class clsDBQuery
         ' The connection is opened only if closed. The state before opening is kept in _ConnState.
         If _ConnState = ConnectionState.Closed Then _Acc.SetConnState(_Connection, ConnectionState.Open, False)
         Select Case _Acc.ProviderType(_Connection)
-            Case eProviderType.OEDB
+            Case eProviderType.OleDb
                 _QueryOLEDB = _ConnOLEDB.CreateCommand
                 _QueryOLEDB.CommandText = CommandText
                 _QueryOLEDB.CommandTimeout = CommandTimeOut
 
-            Case eProviderType.SQLProvider
+            Case eProviderType.SQLClient
                 _QuerySQL = _ConnSQL.CreateCommand
                 _QuerySQL.CommandText = CommandText
                 _QuerySQL.CommandTimeout = CommandTimeOut
@@ -222,12 +222,12 @@ Public Class clsDBQuery
         If ParameterName.Substring(0, 1) <> "@" Then ParameterName = "@" & ParameterName
 
         Select Case _Acc.ProviderType(_Connection)
-            Case eProviderType.OEDB
+            Case eProviderType.OleDb
                 ' OLE DB ignores parameter names and binds "?" placeholders by position, so the
                 ' call order must match the SQL.
                 _QueryOLEDB.Parameters.AddWithValue(ParameterName, ParameterValue)
 
-            Case eProviderType.SQLProvider
+            Case eProviderType.SQLClient
                 _QuerySQL.Parameters.AddWithValue(ParameterName, ParameterValue)
 
             Case eProviderType.OracleClient
@@ -248,7 +248,7 @@ Public Class clsDBQuery
         ' 0 is returned for an unknown provider and when an Npgsql error is dropped.
         Dim Result As Integer = 0
         Select Case _Acc.ProviderType(_Connection)
-            Case eProviderType.OEDB
+            Case eProviderType.OleDb
                 Try
                     ' The transaction is assigned here rather than in InitQuery, so a Transaction
                     ' set after InitQuery still takes effect.
@@ -266,7 +266,7 @@ Public Class clsDBQuery
                     Throw ex
                 End Try
 
-            Case eProviderType.SQLProvider
+            Case eProviderType.SQLClient
 
 RetrySql:       Try
                     _QuerySQL.Transaction = _TransSQL

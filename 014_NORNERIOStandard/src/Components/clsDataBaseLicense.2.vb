@@ -41,7 +41,7 @@ Partial Public Class clsDataBaseLicense
         If My.Computer.FileSystem.FileExists(sUDLFile) Then
             Dim udl As New clsUDLData
             Call udl.FromUDLFile(sUDLFile)
-            _ConnectionString = udl(False, False)
+            _ConnectionString = udl.GetConnectionString(False, False)
             _ConnectionStringEncrypted = Me.Access.ConnectionString_Encrypt(_ConnectionString)
             Return Me.ConnectDataBase()
         Else
@@ -65,7 +65,7 @@ Partial Public Class clsDataBaseLicense
 
         Dim udl As New clsUDLData
         Call udl.FromConnectionString(sConnectionString)
-        _ConnectionString = udl(False, False)
+        _ConnectionString = udl.GetConnectionString(False, False)
         _ConnectionStringEncrypted = Me.Access.ConnectionString_Encrypt(_ConnectionString)
 
         If StoreInRegistry = True AndAlso AppTitle.Trim() <> "" Then
@@ -117,7 +117,7 @@ Partial Public Class clsDataBaseLicense
 
         Dim udl As New clsUDLData
         Call udl.FromUDLFile(sConnectionFile)
-        _ConnectionString = udl(False, False)
+        _ConnectionString = udl.GetConnectionString(False, False)
         _ConnectionStringEncrypted = Me.Access.ConnectionString_Encrypt(_ConnectionString)
 
         If StoreInRegistry = True AndAlso AppTitle.Trim() <> "" Then
@@ -205,7 +205,7 @@ Partial Public Class clsDataBaseLicense
         ' Only MSSQLS, MSSQLX and MY_SQL connections are accepted. Any other DBMS throws with
         ' error code -12.
         Select Case Me.Access.DBMS(Temp_Connection)
-            Case BaseClasses.Enums.eDBMS.eSQLServer, BaseClasses.Enums.eDBMS.eSQLServer, BaseClasses.Enums.eDBMS.eMySQL
+            Case BaseClasses.Enums.eDBMS.eSQLServer, BaseClasses.Enums.eDBMS.ePostGreSQL, BaseClasses.Enums.eDBMS.eOracle
             Case Else
                 Throw New NotImplementedException("Die Verbindung ist keine gültige Server Verbindung. (Fehlercode: -12)")
         End Select
@@ -217,7 +217,7 @@ Partial Public Class clsDataBaseLicense
         _ConnectionInstance = udl.InstanceName
 
         Select Case Me.Access.DBMS(Temp_Connection)
-            Case BaseClasses.Enums.eDBMS.eMySQL
+            Case BaseClasses.Enums.eDBMS.eOracle
                 ' For MY_SQL the database name is taken from UserID instead of InitialCatalog.
                 _ConnectionDataBase = udl.UserID
             Case Else

@@ -38,7 +38,7 @@ Partial Public Class clsDataBaseLicense
         Else
             ' Only SQL Server, Oracle and PostgreSQL get through. Every later Select Case repeats
             ' the same test, and their empty Case Else branches rely on this early return.
-            Select Case DBMS(_Connection)
+            Select Case DBMS
                 Case eDBMS.eSQLServer, eDBMS.eOracle, eDBMS.ePostGreSQL
                     'Alles OK
                 Case Else
@@ -58,7 +58,7 @@ Partial Public Class clsDataBaseLicense
             ' The same StringBuilder is reused for every table. Without the Clear, the previous
             ' CREATE text would be sent ahead of this one.
             sSQL.Clear()
-            Select Case DBMS(_Connection)
+            Select Case DBMS
                 Case eDBMS.eSQLServer
                     ' Only SQL Server names the dbo schema. On Oracle and PostgreSQL the
                     ' unqualified name goes into the connecting user's schema or the first schema
@@ -97,7 +97,7 @@ Partial Public Class clsDataBaseLicense
             ' Only the column name goes to ExistField, so a column that exists with another type
             ' or length is left as it is. The key column ID_License is not in this list, so a
             ' table missing it is not repaired here.
-            Select Case DBMS(_Connection)
+            Select Case DBMS
                 Case eDBMS.eSQLServer
                     If Not ExistField(_Connection, "tblLicense", "GUID_License", Nothing) Then Execute(_Connection, "ALTER TABLE dbo.tblLicense ADD GUID_License UNIQUEIDENTIFIER", 0, Nothing, True)
                     If Not ExistField(_Connection, "tblLicense", "AppTitle", Nothing) Then Execute(_Connection, "ALTER TABLE dbo.tblLicense ADD AppTitle VARCHAR(255)", 0, Nothing, True)
@@ -161,7 +161,7 @@ Partial Public Class clsDataBaseLicense
         'Tabelle tblSession
         If ExistTable(_Connection, "tblSession", Nothing, False) = False Then
             sSQL.Clear()
-            Select Case DBMS(_Connection)
+            Select Case DBMS
                 Case eDBMS.eSQLServer
                     ' ID_License here is a plain number with no foreign key, so sessions are not
                     ' tied to existing tblLicense rows by the database.
@@ -180,7 +180,7 @@ Partial Public Class clsDataBaseLicense
             ' The checks here run in a different order than the CREATE statement lists the
             ' columns. An upgraded table can therefore end up with DataBaseUserName and
             ' SessionLogin in swapped positions compared with a fresh one.
-            Select Case DBMS(_Connection)
+            Select Case DBMS
                 Case eDBMS.eSQLServer
                     If Not ExistField(_Connection, "tblSession", "ID_License", Nothing) Then Execute(_Connection, "ALTER TABLE dbo.tblSession ADD ID_License INT", 0, Nothing, True)
                     If Not ExistField(_Connection, "tblSession", "UserName", Nothing) Then Execute(_Connection, "ALTER TABLE dbo.tblSession ADD UserName VARCHAR(255)", 0, Nothing, True)
@@ -213,7 +213,7 @@ Partial Public Class clsDataBaseLicense
         If ExistTable(_Connection, "tblImport", Nothing, False) = False Then
             ' tblImport keeps only who started an import, when, and against which database name.
             sSQL.Clear()
-            Select Case DBMS(_Connection)
+            Select Case DBMS
                 Case eDBMS.eSQLServer
                     sSQL.Append("CREATE TABLE dbo.tblImport (ID_Import INT PRIMARY KEY IDENTITY(1,1) NOT NULL, UserName VARCHAR(255), ImportStart DATETIME, DataBaseName VARCHAR(255))")
                 Case eDBMS.eOracle
@@ -224,7 +224,7 @@ Partial Public Class clsDataBaseLicense
             End Select
             Execute(_Connection, sSQL.ToString, 0, Nothing, True)
         Else
-            Select Case DBMS(_Connection)
+            Select Case DBMS
                 Case eDBMS.eSQLServer
                     If Not ExistField(_Connection, "tblImport", "UserName", Nothing) Then Execute(_Connection, "ALTER TABLE dbo.tblImport ADD UserName VARCHAR(255)", 0, Nothing, True)
                     If Not ExistField(_Connection, "tblImport", "ImportStart", Nothing) Then Execute(_Connection, "ALTER TABLE dbo.tblImport ADD ImportStart DATETIME", 0, Nothing, True)
@@ -244,7 +244,7 @@ Partial Public Class clsDataBaseLicense
         'Tabelle tblParameter
         If ExistTable(_Connection, "tblParameter", Nothing, False) = False Then
             sSQL.Clear()
-            Select Case DBMS(_Connection)
+            Select Case DBMS
                 Case eDBMS.eSQLServer
                     ' ID_Parameter has no identity or generated default on any system, so every
                     ' insert must supply its own key. A duplicate key is rejected by the primary
@@ -264,7 +264,7 @@ Partial Public Class clsDataBaseLicense
         Else
             ' Only the two value columns are checked. The key ID_Parameter is expected to exist in
             ' any table that already exists.
-            Select Case DBMS(_Connection)
+            Select Case DBMS
                 Case eDBMS.eSQLServer
                     If Not ExistField(_Connection, "tblParameter", "Value_Int", Nothing) Then Execute(_Connection, "ALTER TABLE dbo.tblParameter ADD Value_Int INT", 0, Nothing, True)
                     If Not ExistField(_Connection, "tblParameter", "Value_Text", Nothing) Then Execute(_Connection, "ALTER TABLE dbo.tblParameter ADD Value_Text VARCHAR(255)", 0, Nothing, True)
@@ -284,7 +284,7 @@ Partial Public Class clsDataBaseLicense
             ' tblMessages rows are tied to a database by the name text only, and ValidTo is stored
             ' without any constraint.
             sSQL.Clear()
-            Select Case DBMS(_Connection)
+            Select Case DBMS
                 Case eDBMS.eSQLServer
                     ' Message holds up to 4000 characters. On Oracle, 4000 is the usual upper
                     ' bound for a VARCHAR2 column.
@@ -299,7 +299,7 @@ Partial Public Class clsDataBaseLicense
         Else
             ' When DataBaseName is added here it gets 4000 characters. A freshly created table
             ' gives it 255, so its length depends on how the table came into being.
-            Select Case DBMS(_Connection)
+            Select Case DBMS
                 Case eDBMS.eSQLServer
                     If Not ExistField(_Connection, "tblMessages", "DataBaseName", Nothing) Then Execute(_Connection, "ALTER TABLE dbo.tblMessages ADD DataBaseName VARCHAR(4000)", 0, Nothing, True)
                     If Not ExistField(_Connection, "tblMessages", "Message", Nothing) Then Execute(_Connection, "ALTER TABLE dbo.tblMessages ADD Message VARCHAR(4000)", 0, Nothing, True)

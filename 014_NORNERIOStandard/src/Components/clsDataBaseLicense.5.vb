@@ -303,7 +303,7 @@ Namespace Components
                 If NewGUID_License.Trim = "" Then Return False
 
                 'Abrufen der XML-Datei vom Server und dann core Information am Server schreiben.
-                WS_Data.Url = "https://service.example/AppActivate_V4.asmx"
+                WS_Data.Url = My.Settings.AK_Standard_Components_AppActivate_AppActivate
                 WS_Data.Timeout = 300000
                 If Proxy IsNot Nothing Then WS_Data.Proxy = Proxy.Proxy
                 tmpString = WS_Data.ImportLicenseData(FormatGUID_Std(NewGUID_License), ConnectionHost, ConnectionDataBase, ConnectionInstance, CheckSum, "")
@@ -345,7 +345,7 @@ Namespace Components
                 If _ConnectionChecked = False Then Return False
                 If GUID_License.Trim = "" Then Return False
 
-                WS_Data.Url = "https://service.example/AppActivate_V4.asmx"
+                WS_Data.Url = My.Settings.AK_Standard_Components_AppActivate_AppActivate
                 WS_Data.Timeout = 300000
 
                 If Proxy IsNot Nothing Then WS_Data.Proxy = Proxy.Proxy
@@ -355,14 +355,14 @@ Namespace Components
 
                 If tmpString.Trim = "" And Proxy Is Nothing Then
                     TmpProxy = New clsProxyProperties
-                    TmpProxy.ProxyType = Enums.eProxyType.StandardProxy
+                    TmpProxy.ProxyType = Enums.eProxyType.eSystemProxy
                     WS_Data.Proxy = TmpProxy.Proxy
                     tmpString = WS_Data.GetLicenseData(FormatGUID_Std(GUID_License))
                 End If
                 If tmpString.Trim = "" And Proxy IsNot Nothing Then
-                    If Proxy.ProxyType = Enums.eProxyType.NoProxy Then
+                    If Proxy.ProxyType = Enums.eProxyType.eNoProxy Then
                         TmpProxy = New clsProxyProperties
-                        TmpProxy.ProxyType = Enums.eProxyType.StandardProxy
+                        TmpProxy.ProxyType = Enums.eProxyType.eSystemProxy
                         WS_Data.Proxy = TmpProxy.Proxy
                         tmpString = WS_Data.GetLicenseData(FormatGUID_Std(GUID_License))
                     End If

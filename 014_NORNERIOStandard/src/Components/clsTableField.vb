@@ -100,7 +100,7 @@ Public Class clsTableField
     ''' <remarks></remarks>
     Public Sub New(ByVal FieldName As String, _
                    ByVal DataTypeName As String, _
-                   ByVal SQLFieldType As String)
+                   Optional ByVal SQLFieldType As String = "")
         Me.FieldName = ""
         Me.DataType = System.Type.GetType("System.String")
         Me.SQLFieldType = ""

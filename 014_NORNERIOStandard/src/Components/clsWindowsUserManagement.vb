@@ -333,7 +333,7 @@ Namespace Components
         End Function
 
         ''' <summary>
-        ''' eWindowsUserType.All takes both users and groups. Other child classes are skipped. A
+        ''' eWindowsUserType.UsersAndGroups takes both users and groups. Other child classes are skipped. A
         ''' failure during enumeration returns the entries collected so far.
         ''' </summary>
         Public Function GetAllLocalUsers(UserType As BaseClasses.Enums.eWindowsUserType) As Collection
@@ -349,12 +349,12 @@ Namespace Components
                     Select Case oDirectEntry.SchemaClassName.ToUpper
                         Case "USER"
                             Select Case UserType
-                                Case BaseClasses.Enums.eWindowsUserType.User, BaseClasses.Enums.eWindowsUserType.All
+                                Case BaseClasses.Enums.eWindowsUserType.Users, BaseClasses.Enums.eWindowsUserType.UsersAndGroups
                                     oColl.Add(oDirectEntry)
                             End Select
                         Case "GROUP"
                             Select Case UserType
-                                Case BaseClasses.Enums.eWindowsUserType.Group, BaseClasses.Enums.eWindowsUserType.All
+                                Case BaseClasses.Enums.eWindowsUserType.Groups, BaseClasses.Enums.eWindowsUserType.UsersAndGroups
                                     oColl.Add(oDirectEntry)
                             End Select
                     End Select
@@ -381,12 +381,12 @@ Namespace Components
                     Select Case oDirectEntry.SchemaClassName.ToUpper
                         Case "USER"
                             Select Case UserType
-                                Case BaseClasses.Enums.eWindowsUserType.User, BaseClasses.Enums.eWindowsUserType.All
+                                Case BaseClasses.Enums.eWindowsUserType.Users, BaseClasses.Enums.eWindowsUserType.UsersAndGroups
                                     oColl.Add(oDirectEntry)
                             End Select
                         Case "GROUP"
                             Select Case UserType
-                                Case BaseClasses.Enums.eWindowsUserType.Group, BaseClasses.Enums.eWindowsUserType.All
+                                Case BaseClasses.Enums.eWindowsUserType.Groups, BaseClasses.Enums.eWindowsUserType.UsersAndGroups
                                     oColl.Add(oDirectEntry)
                             End Select
                     End Select
@@ -417,12 +417,12 @@ Namespace Components
                             Select Case oItemEntry.SchemaClassName.ToUpper.Trim
                                 Case "USER"
                                     Select Case UserType
-                                        Case BaseClasses.Enums.eWindowsUserType.User, BaseClasses.Enums.eWindowsUserType.All
+                                        Case BaseClasses.Enums.eWindowsUserType.Users, BaseClasses.Enums.eWindowsUserType.UsersAndGroups
                                             oColl.Add(oItemEntry)
                                     End Select
                                 Case "GROUP"
                                     Select Case UserType
-                                        Case BaseClasses.Enums.eWindowsUserType.Group, BaseClasses.Enums.eWindowsUserType.All
+                                        Case BaseClasses.Enums.eWindowsUserType.Groups, BaseClasses.Enums.eWindowsUserType.UsersAndGroups
                                             oColl.Add(oItemEntry)
                                     End Select
                             End Select

@@ -69,6 +69,16 @@ Namespace My
                 Return CType(Me("AK_Standard_Components_CheckBuild_CheckBuild"),String)
             End Get
         End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://localhost:8089/SWLog.asmx")>  _
+        Public ReadOnly Property AK_Standard_Components_SWLog_SWLog() As String
+            Get
+                Return CType(Me("AK_Standard_Components_SWLog_SWLog"),String)
+            End Get
+        End Property
     End Class
 End Namespace
 

@@ -109,12 +109,12 @@ Partial Class frmConnectionString
         Me.txtConnectionStringEncrypted.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtConnectionStringEncrypted.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtConnectionStringEncrypted.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtConnectionStringEncrypted.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Lupe
+        Me.txtConnectionStringEncrypted.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtConnectionStringEncrypted.ButtonImageUser = Nothing
         Me.txtConnectionStringEncrypted.ButtonTabStop = False
         Me.txtConnectionStringEncrypted.ButtonToolTip = ""
         Me.txtConnectionStringEncrypted.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtConnectionStringEncrypted.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckedListBox
+        Me.txtConnectionStringEncrypted.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtConnectionStringEncrypted.ContextMenuInt = Nothing
         Me.txtConnectionStringEncrypted.DisplayMember = ""
         Me.txtConnectionStringEncrypted.DisplayText = ""
@@ -172,12 +172,12 @@ Partial Class frmConnectionString
         Me.txtConnectionString.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtConnectionString.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtConnectionString.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtConnectionString.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Lupe
+        Me.txtConnectionString.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtConnectionString.ButtonImageUser = Nothing
         Me.txtConnectionString.ButtonTabStop = False
         Me.txtConnectionString.ButtonToolTip = ""
         Me.txtConnectionString.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtConnectionString.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckedListBox
+        Me.txtConnectionString.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtConnectionString.ContextMenuInt = Nothing
         Me.txtConnectionString.DisplayMember = ""
         Me.txtConnectionString.DisplayText = ""
@@ -244,12 +244,12 @@ Partial Class frmConnectionString
         Me.cboCredentials.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboCredentials.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboCredentials.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboCredentials.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Lupe
+        Me.cboCredentials.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboCredentials.ButtonImageUser = Nothing
         Me.cboCredentials.ButtonTabStop = False
         Me.cboCredentials.ButtonToolTip = ""
         Me.cboCredentials.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboCredentials.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckedListBox
+        Me.cboCredentials.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboCredentials.ContextMenuInt = Nothing
         Me.cboCredentials.DisplayMember = ""
         Me.cboCredentials.DisplayText = ""
@@ -295,7 +295,7 @@ Partial Class frmConnectionString
         Me.cboCredentials.TextColor = System.Drawing.Color.Black
         Me.cboCredentials.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboCredentials.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboCredentials.Type = NORNERIO.Standard.Controls.Eingabe.eType.CheckListBox
+        Me.cboCredentials.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboCredentials.Value = ""
         Me.cboCredentials.ValueMember = ""
         '
@@ -307,12 +307,12 @@ Partial Class frmConnectionString
         Me.txtPassword.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtPassword.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtPassword.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtPassword.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Lupe
+        Me.txtPassword.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtPassword.ButtonImageUser = Nothing
         Me.txtPassword.ButtonTabStop = False
         Me.txtPassword.ButtonToolTip = "Kennwort anzeigen"
         Me.txtPassword.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtPassword.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckedListBox
+        Me.txtPassword.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtPassword.ContextMenuInt = Nothing
         Me.txtPassword.DisplayMember = ""
         Me.txtPassword.DisplayText = ""
@@ -358,7 +358,7 @@ Partial Class frmConnectionString
         Me.txtPassword.TextColor = System.Drawing.Color.Black
         Me.txtPassword.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtPassword.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtPassword.Type = NORNERIO.Standard.Controls.Eingabe.eType.CharacterSecret
+        Me.txtPassword.Type = NORNERIO.Standard.Controls.Eingabe.eType.Password
         Me.txtPassword.Value = ""
         Me.txtPassword.ValueMember = ""
         '
@@ -370,12 +370,12 @@ Partial Class frmConnectionString
         Me.txtUsername.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtUsername.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtUsername.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtUsername.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Lupe
+        Me.txtUsername.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtUsername.ButtonImageUser = Nothing
         Me.txtUsername.ButtonTabStop = False
         Me.txtUsername.ButtonToolTip = ""
         Me.txtUsername.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtUsername.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckedListBox
+        Me.txtUsername.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtUsername.ContextMenuInt = Nothing
         Me.txtUsername.DisplayMember = ""
         Me.txtUsername.DisplayText = ""
@@ -433,12 +433,12 @@ Partial Class frmConnectionString
         Me.txtInitialCatalog.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtInitialCatalog.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtInitialCatalog.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtInitialCatalog.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Lupe
+        Me.txtInitialCatalog.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtInitialCatalog.ButtonImageUser = Nothing
         Me.txtInitialCatalog.ButtonTabStop = False
         Me.txtInitialCatalog.ButtonToolTip = ""
         Me.txtInitialCatalog.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtInitialCatalog.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckedListBox
+        Me.txtInitialCatalog.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtInitialCatalog.ContextMenuInt = Nothing
         Me.txtInitialCatalog.DisplayMember = ""
         Me.txtInitialCatalog.DisplayText = ""
@@ -496,12 +496,12 @@ Partial Class frmConnectionString
         Me.txtDataSource.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtDataSource.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtDataSource.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtDataSource.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Lupe
+        Me.txtDataSource.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtDataSource.ButtonImageUser = Nothing
         Me.txtDataSource.ButtonTabStop = False
         Me.txtDataSource.ButtonToolTip = ""
         Me.txtDataSource.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtDataSource.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckedListBox
+        Me.txtDataSource.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtDataSource.ContextMenuInt = Nothing
         Me.txtDataSource.DisplayMember = ""
         Me.txtDataSource.DisplayText = ""
@@ -559,12 +559,12 @@ Partial Class frmConnectionString
         Me.cboDataBaseType.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboDataBaseType.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboDataBaseType.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboDataBaseType.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Lupe
+        Me.cboDataBaseType.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboDataBaseType.ButtonImageUser = Nothing
         Me.cboDataBaseType.ButtonTabStop = False
         Me.cboDataBaseType.ButtonToolTip = ""
         Me.cboDataBaseType.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboDataBaseType.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckedListBox
+        Me.cboDataBaseType.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboDataBaseType.ContextMenuInt = Nothing
         Me.cboDataBaseType.DisplayMember = ""
         Me.cboDataBaseType.DisplayText = ""
@@ -610,7 +610,7 @@ Partial Class frmConnectionString
         Me.cboDataBaseType.TextColor = System.Drawing.Color.Black
         Me.cboDataBaseType.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboDataBaseType.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboDataBaseType.Type = NORNERIO.Standard.Controls.Eingabe.eType.CheckListBox
+        Me.cboDataBaseType.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboDataBaseType.Value = ""
         Me.cboDataBaseType.ValueMember = ""
         '

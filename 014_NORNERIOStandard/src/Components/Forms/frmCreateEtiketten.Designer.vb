@@ -123,7 +123,7 @@ Partial Class frmCreateEtiketten
         Me.txtNumColumns.ButtonTabStop = False
         Me.txtNumColumns.ButtonToolTip = ""
         Me.txtNumColumns.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtNumColumns.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckDistinctList
+        Me.txtNumColumns.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtNumColumns.ContextMenuInt = Nothing
         Me.txtNumColumns.DisplayText = ""
         Me.txtNumColumns.EingabeToolTip = ""
@@ -158,7 +158,7 @@ Partial Class frmCreateEtiketten
         Me.txtNumColumns.TextBackColor = System.Drawing.Color.White
         Me.txtNumColumns.TextColor = System.Drawing.Color.Black
         Me.txtNumColumns.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtNumColumns.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtNumColumns.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtNumColumns.Value = ""
         '
         'txtNumRows
@@ -173,7 +173,7 @@ Partial Class frmCreateEtiketten
         Me.txtNumRows.ButtonTabStop = False
         Me.txtNumRows.ButtonToolTip = ""
         Me.txtNumRows.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtNumRows.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckDistinctList
+        Me.txtNumRows.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtNumRows.ContextMenuInt = Nothing
         Me.txtNumRows.DisplayText = ""
         Me.txtNumRows.EingabeToolTip = ""
@@ -208,7 +208,7 @@ Partial Class frmCreateEtiketten
         Me.txtNumRows.TextBackColor = System.Drawing.Color.White
         Me.txtNumRows.TextColor = System.Drawing.Color.Black
         Me.txtNumRows.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtNumRows.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtNumRows.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtNumRows.Value = ""
         '
         'txtFontSize
@@ -223,7 +223,7 @@ Partial Class frmCreateEtiketten
         Me.txtFontSize.ButtonTabStop = False
         Me.txtFontSize.ButtonToolTip = ""
         Me.txtFontSize.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtFontSize.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckDistinctList
+        Me.txtFontSize.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtFontSize.ContextMenuInt = Nothing
         Me.txtFontSize.DisplayText = ""
         Me.txtFontSize.EingabeToolTip = ""
@@ -258,7 +258,7 @@ Partial Class frmCreateEtiketten
         Me.txtFontSize.TextBackColor = System.Drawing.Color.White
         Me.txtFontSize.TextColor = System.Drawing.Color.Black
         Me.txtFontSize.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtFontSize.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtFontSize.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtFontSize.Value = ""
         '
         'txtPaddingLeft
@@ -273,7 +273,7 @@ Partial Class frmCreateEtiketten
         Me.txtPaddingLeft.ButtonTabStop = False
         Me.txtPaddingLeft.ButtonToolTip = ""
         Me.txtPaddingLeft.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtPaddingLeft.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckDistinctList
+        Me.txtPaddingLeft.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtPaddingLeft.ContextMenuInt = Nothing
         Me.txtPaddingLeft.DisplayText = ""
         Me.txtPaddingLeft.EingabeToolTip = ""
@@ -308,7 +308,7 @@ Partial Class frmCreateEtiketten
         Me.txtPaddingLeft.TextBackColor = System.Drawing.Color.White
         Me.txtPaddingLeft.TextColor = System.Drawing.Color.Black
         Me.txtPaddingLeft.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtPaddingLeft.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtPaddingLeft.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtPaddingLeft.Value = ""
         '
         'txtPaddingTop
@@ -323,7 +323,7 @@ Partial Class frmCreateEtiketten
         Me.txtPaddingTop.ButtonTabStop = False
         Me.txtPaddingTop.ButtonToolTip = ""
         Me.txtPaddingTop.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtPaddingTop.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckDistinctList
+        Me.txtPaddingTop.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtPaddingTop.ContextMenuInt = Nothing
         Me.txtPaddingTop.DisplayText = ""
         Me.txtPaddingTop.EingabeToolTip = ""
@@ -358,7 +358,7 @@ Partial Class frmCreateEtiketten
         Me.txtPaddingTop.TextBackColor = System.Drawing.Color.White
         Me.txtPaddingTop.TextColor = System.Drawing.Color.Black
         Me.txtPaddingTop.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtPaddingTop.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtPaddingTop.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtPaddingTop.Value = ""
         '
         'txtMarginLeft
@@ -373,7 +373,7 @@ Partial Class frmCreateEtiketten
         Me.txtMarginLeft.ButtonTabStop = False
         Me.txtMarginLeft.ButtonToolTip = ""
         Me.txtMarginLeft.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtMarginLeft.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckDistinctList
+        Me.txtMarginLeft.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtMarginLeft.ContextMenuInt = Nothing
         Me.txtMarginLeft.DisplayText = ""
         Me.txtMarginLeft.EingabeToolTip = ""
@@ -408,7 +408,7 @@ Partial Class frmCreateEtiketten
         Me.txtMarginLeft.TextBackColor = System.Drawing.Color.White
         Me.txtMarginLeft.TextColor = System.Drawing.Color.Black
         Me.txtMarginLeft.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtMarginLeft.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtMarginLeft.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtMarginLeft.Value = ""
         '
         'txtMarginTop
@@ -423,7 +423,7 @@ Partial Class frmCreateEtiketten
         Me.txtMarginTop.ButtonTabStop = False
         Me.txtMarginTop.ButtonToolTip = ""
         Me.txtMarginTop.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtMarginTop.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckDistinctList
+        Me.txtMarginTop.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtMarginTop.ContextMenuInt = Nothing
         Me.txtMarginTop.DisplayText = ""
         Me.txtMarginTop.EingabeToolTip = ""
@@ -458,7 +458,7 @@ Partial Class frmCreateEtiketten
         Me.txtMarginTop.TextBackColor = System.Drawing.Color.White
         Me.txtMarginTop.TextColor = System.Drawing.Color.Black
         Me.txtMarginTop.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtMarginTop.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtMarginTop.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtMarginTop.Value = ""
         '
         'txtHeight
@@ -473,7 +473,7 @@ Partial Class frmCreateEtiketten
         Me.txtHeight.ButtonTabStop = False
         Me.txtHeight.ButtonToolTip = ""
         Me.txtHeight.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtHeight.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckDistinctList
+        Me.txtHeight.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtHeight.ContextMenuInt = Nothing
         Me.txtHeight.DisplayText = ""
         Me.txtHeight.EingabeToolTip = ""
@@ -508,7 +508,7 @@ Partial Class frmCreateEtiketten
         Me.txtHeight.TextBackColor = System.Drawing.Color.White
         Me.txtHeight.TextColor = System.Drawing.Color.Black
         Me.txtHeight.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtHeight.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtHeight.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtHeight.Value = ""
         '
         'txtWidth
@@ -523,7 +523,7 @@ Partial Class frmCreateEtiketten
         Me.txtWidth.ButtonTabStop = False
         Me.txtWidth.ButtonToolTip = ""
         Me.txtWidth.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtWidth.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckDistinctList
+        Me.txtWidth.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtWidth.ContextMenuInt = Nothing
         Me.txtWidth.DisplayText = ""
         Me.txtWidth.EingabeToolTip = ""
@@ -558,7 +558,7 @@ Partial Class frmCreateEtiketten
         Me.txtWidth.TextBackColor = System.Drawing.Color.White
         Me.txtWidth.TextColor = System.Drawing.Color.Black
         Me.txtWidth.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtWidth.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtWidth.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtWidth.Value = ""
         '
         'KryptonHeader
@@ -585,7 +585,7 @@ Partial Class frmCreateEtiketten
         Me.txtFile.ButtonTabStop = False
         Me.txtFile.ButtonToolTip = ""
         Me.txtFile.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtFile.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckDistinctList
+        Me.txtFile.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtFile.ContextMenuInt = Nothing
         Me.txtFile.DisplayText = ""
         Me.txtFile.EingabeToolTip = ""
@@ -620,7 +620,7 @@ Partial Class frmCreateEtiketten
         Me.txtFile.TextBackColor = System.Drawing.Color.White
         Me.txtFile.TextColor = System.Drawing.Color.Black
         Me.txtFile.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtFile.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtFile.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtFile.Value = ""
         '
         'txtStartColumn
@@ -635,7 +635,7 @@ Partial Class frmCreateEtiketten
         Me.txtStartColumn.ButtonTabStop = False
         Me.txtStartColumn.ButtonToolTip = ""
         Me.txtStartColumn.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtStartColumn.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckDistinctList
+        Me.txtStartColumn.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtStartColumn.ContextMenuInt = Nothing
         Me.txtStartColumn.DisplayText = ""
         Me.txtStartColumn.EingabeToolTip = ""
@@ -670,7 +670,7 @@ Partial Class frmCreateEtiketten
         Me.txtStartColumn.TextBackColor = System.Drawing.Color.White
         Me.txtStartColumn.TextColor = System.Drawing.Color.Black
         Me.txtStartColumn.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtStartColumn.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtStartColumn.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtStartColumn.Value = ""
         '
         'txtStartRow
@@ -685,7 +685,7 @@ Partial Class frmCreateEtiketten
         Me.txtStartRow.ButtonTabStop = False
         Me.txtStartRow.ButtonToolTip = ""
         Me.txtStartRow.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtStartRow.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckDistinctList
+        Me.txtStartRow.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtStartRow.ContextMenuInt = Nothing
         Me.txtStartRow.DisplayText = ""
         Me.txtStartRow.EingabeToolTip = ""
@@ -720,7 +720,7 @@ Partial Class frmCreateEtiketten
         Me.txtStartRow.TextBackColor = System.Drawing.Color.White
         Me.txtStartRow.TextColor = System.Drawing.Color.Black
         Me.txtStartRow.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtStartRow.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtStartRow.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtStartRow.Value = ""
         '
         'Header_2

@@ -121,11 +121,11 @@ Partial Class frmCreateSupport
         Me.txtZeit.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtZeit.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtZeit.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtZeit.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Anzeigen
+        Me.txtZeit.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Eye
         Me.txtZeit.ButtonTabStop = False
         Me.txtZeit.ButtonToolTip = ""
         Me.txtZeit.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtZeit.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UnCheckAll
+        Me.txtZeit.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtZeit.ContextMenuInt = Nothing
         Me.txtZeit.DisplayMember = ""
         Me.txtZeit.DisplayText = ""
@@ -163,7 +163,7 @@ Partial Class frmCreateSupport
         Me.txtZeit.TextBackColor = System.Drawing.Color.White
         Me.txtZeit.TextColor = System.Drawing.Color.Black
         Me.txtZeit.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtZeit.Type = NORNERIO.Standard.Controls.Eingabe.eType.Combobox
+        Me.txtZeit.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.txtZeit.Value = ""
         Me.txtZeit.ValueMember = ""
         '
@@ -175,11 +175,11 @@ Partial Class frmCreateSupport
         Me.txtFestnetz.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtFestnetz.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtFestnetz.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtFestnetz.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Anzeigen
+        Me.txtFestnetz.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Eye
         Me.txtFestnetz.ButtonTabStop = False
         Me.txtFestnetz.ButtonToolTip = ""
         Me.txtFestnetz.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtFestnetz.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UnCheckAll
+        Me.txtFestnetz.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtFestnetz.ContextMenuInt = Nothing
         Me.txtFestnetz.DisplayMember = ""
         Me.txtFestnetz.DisplayText = ""
@@ -217,7 +217,7 @@ Partial Class frmCreateSupport
         Me.txtFestnetz.TextBackColor = System.Drawing.Color.White
         Me.txtFestnetz.TextColor = System.Drawing.Color.Black
         Me.txtFestnetz.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtFestnetz.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtFestnetz.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtFestnetz.Value = ""
         Me.txtFestnetz.ValueMember = ""
         '
@@ -229,11 +229,11 @@ Partial Class frmCreateSupport
         Me.txtInstitution.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtInstitution.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtInstitution.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtInstitution.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Anzeigen
+        Me.txtInstitution.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Eye
         Me.txtInstitution.ButtonTabStop = False
         Me.txtInstitution.ButtonToolTip = ""
         Me.txtInstitution.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtInstitution.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UnCheckAll
+        Me.txtInstitution.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtInstitution.ContextMenuInt = Nothing
         Me.txtInstitution.DisplayMember = ""
         Me.txtInstitution.DisplayText = ""
@@ -271,7 +271,7 @@ Partial Class frmCreateSupport
         Me.txtInstitution.TextBackColor = System.Drawing.Color.White
         Me.txtInstitution.TextColor = System.Drawing.Color.Black
         Me.txtInstitution.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtInstitution.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtInstitution.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtInstitution.Value = ""
         Me.txtInstitution.ValueMember = ""
         '
@@ -283,11 +283,11 @@ Partial Class frmCreateSupport
         Me.txtNachname.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtNachname.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtNachname.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtNachname.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Anzeigen
+        Me.txtNachname.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Eye
         Me.txtNachname.ButtonTabStop = False
         Me.txtNachname.ButtonToolTip = ""
         Me.txtNachname.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtNachname.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UnCheckAll
+        Me.txtNachname.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtNachname.ContextMenuInt = Nothing
         Me.txtNachname.DisplayMember = ""
         Me.txtNachname.DisplayText = ""
@@ -325,7 +325,7 @@ Partial Class frmCreateSupport
         Me.txtNachname.TextBackColor = System.Drawing.Color.White
         Me.txtNachname.TextColor = System.Drawing.Color.Black
         Me.txtNachname.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtNachname.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtNachname.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtNachname.Value = ""
         Me.txtNachname.ValueMember = ""
         '
@@ -337,11 +337,11 @@ Partial Class frmCreateSupport
         Me.txtVorname.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtVorname.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtVorname.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtVorname.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Anzeigen
+        Me.txtVorname.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Eye
         Me.txtVorname.ButtonTabStop = False
         Me.txtVorname.ButtonToolTip = ""
         Me.txtVorname.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtVorname.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UnCheckAll
+        Me.txtVorname.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtVorname.ContextMenuInt = Nothing
         Me.txtVorname.DisplayMember = ""
         Me.txtVorname.DisplayText = ""
@@ -379,7 +379,7 @@ Partial Class frmCreateSupport
         Me.txtVorname.TextBackColor = System.Drawing.Color.White
         Me.txtVorname.TextColor = System.Drawing.Color.Black
         Me.txtVorname.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtVorname.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtVorname.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtVorname.Value = ""
         Me.txtVorname.ValueMember = ""
         '
@@ -391,11 +391,11 @@ Partial Class frmCreateSupport
         Me.txtAnrede.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnrede.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnrede.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnrede.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Anzeigen
+        Me.txtAnrede.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Eye
         Me.txtAnrede.ButtonTabStop = False
         Me.txtAnrede.ButtonToolTip = ""
         Me.txtAnrede.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnrede.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UnCheckAll
+        Me.txtAnrede.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtAnrede.ContextMenuInt = Nothing
         Me.txtAnrede.DisplayMember = ""
         Me.txtAnrede.DisplayText = ""
@@ -433,7 +433,7 @@ Partial Class frmCreateSupport
         Me.txtAnrede.TextBackColor = System.Drawing.Color.White
         Me.txtAnrede.TextColor = System.Drawing.Color.Black
         Me.txtAnrede.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtAnrede.Type = NORNERIO.Standard.Controls.Eingabe.eType.Combobox
+        Me.txtAnrede.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.txtAnrede.Value = ""
         Me.txtAnrede.ValueMember = ""
         '
@@ -445,11 +445,11 @@ Partial Class frmCreateSupport
         Me.txtBereich.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBereich.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBereich.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBereich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Anzeigen
+        Me.txtBereich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Eye
         Me.txtBereich.ButtonTabStop = False
         Me.txtBereich.ButtonToolTip = ""
         Me.txtBereich.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBereich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UnCheckAll
+        Me.txtBereich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtBereich.ContextMenuInt = Nothing
         Me.txtBereich.DisplayMember = ""
         Me.txtBereich.DisplayText = ""
@@ -487,7 +487,7 @@ Partial Class frmCreateSupport
         Me.txtBereich.TextBackColor = System.Drawing.Color.White
         Me.txtBereich.TextColor = System.Drawing.Color.Black
         Me.txtBereich.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtBereich.Type = NORNERIO.Standard.Controls.Eingabe.eType.Combobox
+        Me.txtBereich.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.txtBereich.Value = ""
         Me.txtBereich.ValueMember = ""
         '
@@ -499,11 +499,11 @@ Partial Class frmCreateSupport
         Me.txtEMail.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtEMail.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtEMail.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtEMail.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Anzeigen
+        Me.txtEMail.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Eye
         Me.txtEMail.ButtonTabStop = False
         Me.txtEMail.ButtonToolTip = ""
         Me.txtEMail.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtEMail.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UnCheckAll
+        Me.txtEMail.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtEMail.ContextMenuInt = Nothing
         Me.txtEMail.DisplayMember = ""
         Me.txtEMail.DisplayText = ""
@@ -541,7 +541,7 @@ Partial Class frmCreateSupport
         Me.txtEMail.TextBackColor = System.Drawing.Color.White
         Me.txtEMail.TextColor = System.Drawing.Color.Black
         Me.txtEMail.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtEMail.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtEMail.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtEMail.Value = ""
         Me.txtEMail.ValueMember = ""
         '
@@ -564,11 +564,11 @@ Partial Class frmCreateSupport
         Me.txtThema.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtThema.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtThema.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtThema.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Anzeigen
+        Me.txtThema.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Eye
         Me.txtThema.ButtonTabStop = False
         Me.txtThema.ButtonToolTip = ""
         Me.txtThema.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtThema.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UnCheckAll
+        Me.txtThema.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtThema.ContextMenuInt = Nothing
         Me.txtThema.DisplayMember = ""
         Me.txtThema.DisplayText = ""
@@ -606,7 +606,7 @@ Partial Class frmCreateSupport
         Me.txtThema.TextBackColor = System.Drawing.Color.White
         Me.txtThema.TextColor = System.Drawing.Color.Black
         Me.txtThema.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtThema.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtThema.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtThema.Value = ""
         Me.txtThema.ValueMember = ""
         '

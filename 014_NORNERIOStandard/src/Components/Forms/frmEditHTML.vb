@@ -57,10 +57,10 @@ Public Class frmEditHTML
             Me.ExtendedWebBrowser.Dock = DockStyle.Fill
             Me.KryptonRichTextBox.Dock = DockStyle.Fill
             Dim rm As New RessourcenFiles.clsRessourcen
-            Me.Icon = rm.GetIcon(RessourcenFiles.eIcons16.Browser)
-            Me.cmdBrowserView.Image = rm.GetImage(RessourcenFiles.eIcons16.Browser)
-            Me.cmdHTMLEdit.Image = rm.GetImage(RessourcenFiles.eIcons16.ProgrammInfo)
-            Me.cmdHTMLText.Image = rm.GetImage(RessourcenFiles.eIcons16.HTML)
+            Me.Icon = rm.GetIcon(RessourcenFiles.eIcons16.Globe_Blue)
+            Me.cmdBrowserView.Image = rm.GetImage(RessourcenFiles.eIcons16.Globe_Blue)
+            Me.cmdHTMLEdit.Image = rm.GetImage(RessourcenFiles.eIcons16.Window_Information)
+            Me.cmdHTMLText.Image = rm.GetImage(RessourcenFiles.eIcons16.Code)
             Me.cmdBrowserView.ToolTipTitle = "WebBrowser-Vorschau"
             Me.cmdHTMLEdit.ToolTipTitle = "Editor-Ansicht"
             Me.cmdHTMLText.ToolTipTitle = "HTML-Code-Ansicht"

@@ -65,10 +65,10 @@ Public Class frmEditUser
         Dim oImageList As New ImageList
 
         With oImageList
-            .Images.Add("User_Monitor", oRessources.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.img_7235))
-            .Images.Add("Users", oRessources.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.img_7236))
-            .Images.Add("ID_Card", oRessources.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.img_7223))
-            .Images.Add("ID_Card_Add", oRessources.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.img_7228))
+            .Images.Add("User_Monitor", oRessources.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.User_Monitor))
+            .Images.Add("Users", oRessources.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Users))
+            .Images.Add("ID_Card", oRessources.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.ID_Card))
+            .Images.Add("ID_Card_Add", oRessources.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.ID_Card_Add))
         End With
 
         ' This replaces the designer's ImageList; the keys added above must match the ImageKey
@@ -218,7 +218,7 @@ Public Class frmEditUser
         If IDUser = 0 Then
             mIDUser = 0
             HG_Details.ValuesPrimary.Heading = "Neuen Benutzer anlegen"
-            HG_Details.ValuesPrimary.Image = oRessource.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.img_7228)
+            HG_Details.ValuesPrimary.Image = oRessource.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.ID_Card_Add)
             HG_Details.ValuesSecondary.Heading = "Legen Sie hier einen neuen Benutzer für den GMP Assistenten an."
 
             txtAnmeldename.Text = ""
@@ -239,7 +239,7 @@ Public Class frmEditUser
             lblPassword2.Enabled = True
             btnDeleteUser.Enabled = ComponentFactory.Krypton.Toolkit.ButtonEnabled.False
             btnLockStatus.Enabled = ComponentFactory.Krypton.Toolkit.ButtonEnabled.False
-            btnLockStatus.Image = oRessource.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.img_7128)
+            btnLockStatus.Image = oRessource.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Lock_Open)
             btnLockStatus.ToolTipBody = "Account sperren"
             mWinGroup = False
 
@@ -264,7 +264,7 @@ Public Class frmEditUser
 
         Else
             HG_Details.ValuesPrimary.Heading = "Nutzerdaten verwalten"
-            HG_Details.ValuesPrimary.Image = oRessource.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.img_7226)
+            HG_Details.ValuesPrimary.Image = oRessource.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.ID_Card_Preferences)
             ' Only a different ID reloads the name, passwords, remark, mode and rights; picking
             ' the user already in mIDUser leaves the text fields as they are.
             If IDUser <> mIDUser Then
@@ -367,11 +367,11 @@ Public Class frmEditUser
 
         If oUser.Locked Then
             strStatus = "gesperrt"
-            btnLockStatus.Image = oRessource.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.img_7127)
+            btnLockStatus.Image = oRessource.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Lock)
             btnLockStatus.ToolTipBody = "Account freigeben"
         Else
             strStatus = "normal"
-            btnLockStatus.Image = oRessource.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.img_7128)
+            btnLockStatus.Image = oRessource.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Lock_Open)
             btnLockStatus.ToolTipBody = "Account sperren"
         End If
 

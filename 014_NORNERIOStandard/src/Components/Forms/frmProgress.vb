@@ -600,15 +600,15 @@ Public Class frmProgress
             ' ToString on that cell, so other values must not be passed.
             Select Case Type
                 Case Is = LogType.eInfo
-                    GridViewLogs.Rows(intRowIndex).Cells("Img").Value = objRessourcen.GetArray(NORNERIO.Standard.RessourcenFiles.eIcons16.information, System.Drawing.Imaging.ImageFormat.Png)
+                    GridViewLogs.Rows(intRowIndex).Cells("Img").Value = objRessourcen.GetArray(NORNERIO.Standard.RessourcenFiles.eIcons.information, System.Drawing.Imaging.ImageFormat.Png)
                     ' The labels are padded to the same width so the columns line up in the saved
                     ' file.
                     GridViewLogs.Rows(intRowIndex).Cells("Type").Value = "Info    :"
                 Case Is = LogType.eWarning
-                    GridViewLogs.Rows(intRowIndex).Cells("Img").Value = objRessourcen.GetArray(NORNERIO.Standard.RessourcenFiles.eIcons16.exclamation, System.Drawing.Imaging.ImageFormat.Png)
+                    GridViewLogs.Rows(intRowIndex).Cells("Img").Value = objRessourcen.GetArray(NORNERIO.Standard.RessourcenFiles.eIcons16.Warning, System.Drawing.Imaging.ImageFormat.Png)
                     GridViewLogs.Rows(intRowIndex).Cells("Type").Value = "Warnung :"
                 Case Is = LogType.eError
-                    GridViewLogs.Rows(intRowIndex).Cells("Img").Value = objRessourcen.GetArray(NORNERIO.Standard.RessourcenFiles.eIcons16.stop_error, System.Drawing.Imaging.ImageFormat.Png)
+                    GridViewLogs.Rows(intRowIndex).Cells("Img").Value = objRessourcen.GetArray(NORNERIO.Standard.RessourcenFiles.eIcons16.Shield_Error, System.Drawing.Imaging.ImageFormat.Png)
                     GridViewLogs.Rows(intRowIndex).Cells("Type").Value = "Error   :"
             End Select
 

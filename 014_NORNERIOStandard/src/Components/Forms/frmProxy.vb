@@ -70,7 +70,7 @@ Public Class frmProxy
         ' Verwendeter Recource
         Dim r As New clsRessourcen
 
-        Icon = r.GetIcon(eIcons16.Configure16)
+        Icon = r.GetIcon(eIcons16.Gear)
 
     End Sub
 

@@ -61,10 +61,10 @@ Partial Class frmSelectFile
         Me.txtFile.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtFile.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtFile.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtFile.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.File
+        Me.txtFile.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtFile.ButtonTabStop = False
         Me.txtFile.ButtonToolTip = ""
-        Me.txtFile.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ShowMessageBox
+        Me.txtFile.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtFile.ContextMenuInt = Nothing
         Me.txtFile.DisplayText = ""
         Me.txtFile.EingabeToolTip = ""
@@ -96,7 +96,7 @@ Partial Class frmSelectFile
         Me.txtFile.TextBackColor = System.Drawing.Color.White
         Me.txtFile.TextColor = System.Drawing.Color.Black
         Me.txtFile.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtFile.Type = NORNERIO.Standard.Controls.Eingabe.eType.File
+        Me.txtFile.Type = NORNERIO.Standard.Controls.Eingabe.eType.FileOpen
         Me.txtFile.Value = ""
         '
         'FormFooterStyle

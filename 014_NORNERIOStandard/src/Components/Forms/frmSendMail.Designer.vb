@@ -57,7 +57,7 @@ Partial Class frmSendMail
         Me.txtEmpfaengerAdress.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtEmpfaengerAdress.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtEmpfaengerAdress.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtEmpfaengerAdress.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Leer
+        Me.txtEmpfaengerAdress.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtEmpfaengerAdress.ButtonTabStop = False
         Me.txtEmpfaengerAdress.ButtonToolTip = ""
         Me.txtEmpfaengerAdress.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
@@ -99,7 +99,7 @@ Partial Class frmSendMail
         Me.txtEmpfaengerAdress.TextBackColor = System.Drawing.Color.White
         Me.txtEmpfaengerAdress.TextColor = System.Drawing.Color.Black
         Me.txtEmpfaengerAdress.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtEmpfaengerAdress.Type = NORNERIO.Standard.Controls.Eingabe.eType.einLeerzeichenErlaubtText
+        Me.txtEmpfaengerAdress.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtEmpfaengerAdress.Value = ""
         Me.txtEmpfaengerAdress.ValueMember = ""
         '
@@ -117,7 +117,7 @@ Partial Class frmSendMail
         Me.txtAttachment.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAttachment.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAttachment.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAttachment.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Leer
+        Me.txtAttachment.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAttachment.ButtonTabStop = False
         Me.txtAttachment.ButtonToolTip = ""
         Me.txtAttachment.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
@@ -159,7 +159,7 @@ Partial Class frmSendMail
         Me.txtAttachment.TextBackColor = System.Drawing.Color.White
         Me.txtAttachment.TextColor = System.Drawing.Color.Black
         Me.txtAttachment.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtAttachment.Type = NORNERIO.Standard.Controls.Eingabe.eType.einLeerzeichenErlaubtText
+        Me.txtAttachment.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAttachment.Value = ""
         Me.txtAttachment.ValueMember = ""
         '
@@ -169,7 +169,7 @@ Partial Class frmSendMail
         Me.txtSubject.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtSubject.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtSubject.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtSubject.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Leer
+        Me.txtSubject.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtSubject.ButtonTabStop = False
         Me.txtSubject.ButtonToolTip = ""
         Me.txtSubject.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
@@ -211,7 +211,7 @@ Partial Class frmSendMail
         Me.txtSubject.TextBackColor = System.Drawing.Color.White
         Me.txtSubject.TextColor = System.Drawing.Color.Black
         Me.txtSubject.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtSubject.Type = NORNERIO.Standard.Controls.Eingabe.eType.einLeerzeichenErlaubtText
+        Me.txtSubject.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtSubject.Value = ""
         Me.txtSubject.ValueMember = ""
         '
@@ -221,7 +221,7 @@ Partial Class frmSendMail
         Me.txtEmpfaengerName.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtEmpfaengerName.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtEmpfaengerName.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtEmpfaengerName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Leer
+        Me.txtEmpfaengerName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtEmpfaengerName.ButtonTabStop = False
         Me.txtEmpfaengerName.ButtonToolTip = ""
         Me.txtEmpfaengerName.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
@@ -263,7 +263,7 @@ Partial Class frmSendMail
         Me.txtEmpfaengerName.TextBackColor = System.Drawing.Color.White
         Me.txtEmpfaengerName.TextColor = System.Drawing.Color.Black
         Me.txtEmpfaengerName.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtEmpfaengerName.Type = NORNERIO.Standard.Controls.Eingabe.eType.einLeerzeichenErlaubtText
+        Me.txtEmpfaengerName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtEmpfaengerName.Value = ""
         Me.txtEmpfaengerName.ValueMember = ""
         '

@@ -278,10 +278,10 @@ Partial Public Class frmUserManagement
             ' Schema classes other than USER and GROUP leave Img and Group empty.
             Select Case tmpDE.SchemaClassName.ToUpper
               Case "USER"
-                .Item("Img") = Res.GetArray(RessourcenFiles.eIcons16.User1, Imaging.ImageFormat.Png)
+                .Item("Img") = Res.GetArray(RessourcenFiles.eIcons16.User, Imaging.ImageFormat.Png)
                 .Item("Group") = 0
               Case "GROUP"
-                .Item("Img") = Res.GetArray(RessourcenFiles.eIcons16.Group1, Imaging.ImageFormat.Png)
+                .Item("Img") = Res.GetArray(RessourcenFiles.eIcons16.Users, Imaging.ImageFormat.Png)
                 .Item("Group") = 1
             End Select
 

@@ -89,7 +89,7 @@ Namespace Global.NORNERIO.ZalveLia.BaseClasses
 		''' </summary>
 		Public ReadOnly Property Contains(GUID As String) As Boolean
 			Get
-				Return _GUIDs.Contains(clsGlobalFunctions.FormatGUID_Std(GUID))
+				Return _GUIDs.Contains(NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(GUID))
 			End Get
 		End Property
 #End Region
@@ -116,8 +116,8 @@ Namespace Global.NORNERIO.ZalveLia.BaseClasses
 		''' Skips the duplicate check. An empty GUID is ignored but still returns True.
 		''' </summary>
 		Public Function AddWithoutCheck(GUID As String) As Boolean
-			If clsGlobalFunctions.GUID_Empty(GUID) Then Return True
-			GUID = clsGlobalFunctions.FormatGUID_Std(GUID)
+			If NORNERIO.Standard.Components.clsGlobalFunctions.GUID_Empty(GUID) Then Return True
+			GUID = NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(GUID)
 
 			_GUIDs.Add(GUID)
 			_Querys = Nothing
@@ -136,9 +136,9 @@ Namespace Global.NORNERIO.ZalveLia.BaseClasses
 			Table = Table.DefaultView.ToTable(True, New String() {GUID_FieldName})
 
 			For Each row As DataRow In Table.Rows
-				sGUID = clsGlobalFunctions.FormatGUID_Std(clsGlobalFunctions.NZ(row(0), "").ToString)
+				sGUID = NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(row(0), "").ToString)
 				' NULL values come through NZ as "" and are skipped here.
-				If clsGlobalFunctions.GUID_Empty(sGUID) Then Continue For
+				If NORNERIO.Standard.Components.clsGlobalFunctions.GUID_Empty(sGUID) Then Continue For
 				If _GUIDs.Contains(sGUID) Then Continue For
 
 				_GUIDs.Add(sGUID)
@@ -150,8 +150,8 @@ Namespace Global.NORNERIO.ZalveLia.BaseClasses
 			Return True
 		End Function
 		Public Sub Add(GUID As String)
-			If clsGlobalFunctions.GUID_Empty(GUID) Then Exit Sub
-			GUID = clsGlobalFunctions.FormatGUID_Std(GUID)
+			If NORNERIO.Standard.Components.clsGlobalFunctions.GUID_Empty(GUID) Then Exit Sub
+			GUID = NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(GUID)
 
 			If _GUIDs.Contains(GUID) Then Exit Sub
 
@@ -160,8 +160,8 @@ Namespace Global.NORNERIO.ZalveLia.BaseClasses
 			_QuerysForDataTable = Nothing
 		End Sub
 		Public Sub Remove(GUID As String)
-			If clsGlobalFunctions.GUID_Empty(GUID) Then Exit Sub
-			GUID = clsGlobalFunctions.FormatGUID_Std(GUID)
+			If NORNERIO.Standard.Components.clsGlobalFunctions.GUID_Empty(GUID) Then Exit Sub
+			GUID = NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(GUID)
 
 			If Not _GUIDs.Contains(GUID) Then Exit Sub
 
@@ -190,7 +190,7 @@ Namespace Global.NORNERIO.ZalveLia.BaseClasses
 				If sb.Length > 0 Then sb.Append(",")
 				' Braces are removed and each GUID is wrapped in a Convert(...,'System.Guid')
 				' call.
-				sb.Append("Convert('" & clsGlobalFunctions.FormatGUID_Std(Item(i)).Replace("{", "").Replace("}", "") & "','System.Guid')")
+				sb.Append("Convert('" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(Item(i)).Replace("{", "").Replace("}", "") & "','System.Guid')")
 				If sb.ToString.Length > MaxQueryLength Or i = Count - 1 Then
 					_QuerysForDataTable.Add(sb.ToString)
 					sb.Clear()
@@ -208,7 +208,7 @@ Namespace Global.NORNERIO.ZalveLia.BaseClasses
 
 			For i As Integer = 0 To Count - 1
 				If sb.Length > 0 Then sb.Append(",")
-				sb.Append(clsGlobalFunctions.FormatGUID(Item(i), _App.Database.OLEDBConnection, ",", True))
+				sb.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(Item(i), _App.Database.OLEDBConnection, ",", True))
 				If sb.ToString.Length > MaxQueryLength Or i = Count - 1 Then
 					_Querys.Add(sb.ToString)
 					sb.Clear()

@@ -110,7 +110,7 @@ Public Class frmConnectionString
     Public Sub SetConnectionString(ConnectionString As String)
         If ConnectionString.Trim = "" Then Exit Sub
 
-        Dim _oObject As New Classes.clsUDLData
+        Dim _oObject As New Components.clsUDLData
         With _oObject
             .FromConnectionString(ConnectionString)
 
@@ -251,7 +251,7 @@ Public Class frmConnectionString
     ''' "", not an exception.
     ''' </summary>
     Private Function GetConnectionString(IsEncrypted As Boolean) As String
-        Dim oUDLData As New Classes.clsUDLData
+        Dim oUDLData As New Components.clsUDLData
         Dim s As String = ""
 
         If txtDatasource.Value.Trim = "" Then
@@ -280,7 +280,7 @@ Public Class frmConnectionString
                     ' Passwords are trimmed, so leading or trailing spaces are not kept.
                     .Password = txtPassword.Value.Trim
                 End With
-                s = oUDLData(False, False)
+                s = oUDLData.GetConnectionString(False, False)
 
             Case Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                 If txtUsername.Text.Trim = "" Then
@@ -298,7 +298,7 @@ Public Class frmConnectionString
                     .UserID = txtUsername.Text.Trim
                     .Password = txtPassword.Value.Trim
                 End With
-                s = oUDLData(False, False)
+                s = oUDLData.GetConnectionString(False, False)
 
             Case Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                 With oUDLData
@@ -325,7 +325,7 @@ Public Class frmConnectionString
                             .IntegratedSecurity = True
                     End Select
                 End With
-                s = oUDLData(False, False)
+                s = oUDLData.GetConnectionString(False, False)
 
             Case Else
                 Return ""
@@ -388,7 +388,7 @@ Public Class frmConnectionString
             Application.DoEvents()
 
             ' Replaces the shared instance, so later encrypt calls also use the new one.
-            _Acc = New Classes.clsAccess
+            _Acc = New Components.clsAccess
 
             Try
                 Dim db As Object = _Acc.ConnectDataBase_ConnectionString(s, False)

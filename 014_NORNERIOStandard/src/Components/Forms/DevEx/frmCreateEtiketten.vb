@@ -135,7 +135,7 @@ Public Class frmCreateEtiketten
     Private Sub txtFile_FileDialog(ByRef Cancel As Boolean, ByRef DialogType As NORNERIO.Standard.Controls.DevEx.Eingabe.eDialogType, ByRef Title As String, ByRef FileFilter As String, ByRef FilterIndex As Integer, ByRef sFileName As String, ByRef OverwritePromt As Boolean) Handles txtFile.FileDialog
         ' Leaving Cancel False lets the save dialog open, limited to PDF files.
         Cancel = False
-        DialogType = NORNERIO.Standard.Controls.DevEx.Eingabe.eDialogType.Save
+        DialogType = NORNERIO.Standard.Controls.DevEx.Eingabe.eDialogType.SaveFileDialog
         Title = "Etiketten ausgeben"
         FileFilter = "Adobe PDF-Dateien (*.pdf)|*.pdf"
         ' The suggested name is today's date in yyyy-MM-dd form followed by "_Etiketten.pdf".

@@ -244,10 +244,10 @@ Public Class frmEditUser
         Dim myRessources As New clsRessourcen
 
         If Gesperrt Then
-            myBtn.ImageOptions.Image = myRessources.GetImage(eIcons16.user_Lock_16)
+            myBtn.ImageOptions.Image = myRessources.GetImage(eIcons16.Lock)
             myBtn.ToolTip = "Account freigeben"
         Else
-            myBtn.ImageOptions.Image = myRessources.GetImage(eIcons16.user_Unlock_16)
+            myBtn.ImageOptions.Image = myRessources.GetImage(eIcons16.Lock_Open)
             myBtn.ToolTip = "Account sperren"
         End If
 

@@ -79,7 +79,7 @@ Public Class frmProxy
 #Region "Icon festlegen"
             ' Set after InitializeComponent so it replaces the icon set there.
             Dim R As New NORNERIO.Standard.RessourcenFiles.clsRessourcen
-            Me.Icon = R.GetIcon(NORNERIO.Standard.RessourcenFiles.eIcons16.Wartung)
+            Me.Icon = R.GetIcon(NORNERIO.Standard.RessourcenFiles.eIcons16.Gears)
 #End Region
         Catch ex As Exception
             MessageBox.Show(String.Format("Fehler beim Initialisieren des Proxy-Dialogs: {0}", ex.Message), "Fehler", MessageBoxButtons.OK, MessageBoxIcon.Error)

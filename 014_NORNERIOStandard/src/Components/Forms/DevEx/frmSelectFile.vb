@@ -101,7 +101,7 @@ Namespace Components.Forms.DevEx
         ''' </summary>
         Private Sub txtFile_FileDialog(ByRef Cancel As Boolean, ByRef DialogType As Eingabe.eDialogType, ByRef Title As String, ByRef FileFilter As String, ByRef FilterIndex As Integer, ByRef sFileName As String, ByRef OverwritePromt As Boolean) Handles txtFile.FileDialog
             Cancel = False
-            DialogType = Eingabe.eDialogType.OpenFile
+            DialogType = Eingabe.eDialogType.OpenFileDialog
             ' The file dialog shows the same text as the window's title bar.
             Title = Me.Title
             FileFilter = Me.FileFilter

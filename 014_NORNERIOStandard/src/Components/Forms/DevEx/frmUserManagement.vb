@@ -239,8 +239,8 @@ Public Class frmUserManagement
     Private Sub SymboleSetzen()
         Dim mRes As New clsRessourcen
         Me.IconOptions.ShowIcon = False
-        Me.btnUser.ImageOptions.Image = mRes.GetImage(eIcons16.Person_16)
-        Me.btnComputer.ImageOptions.Image = mRes.GetImage(eIcons16.PersonWorkstation_16)
+        Me.btnUser.ImageOptions.Image = mRes.GetImage(eIcons16.User)
+        Me.btnComputer.ImageOptions.Image = mRes.GetImage(eIcons16.User_Monitor)
     End Sub
 
     Protected Overrides Sub ApplyLayoutZeilen()
@@ -705,7 +705,7 @@ Public Class frmUserManagement
         ' image, matching the Img values.
         If _BenutzerBilder Is Nothing Then
             Dim mRessourcen As New clsRessourcen
-            _BenutzerBilder = mRessourcen.GetImageList({eIcons16.User_16, eIcons16.Users_16})
+            _BenutzerBilder = mRessourcen.GetImageList({eIcons16.User, eIcons16.Users})
         End If
         Return _BenutzerBilder
     End Function

@@ -1,0 +1,505 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports NORNERIO.Standard.Controls
+
+''' <summary>
+''' Part 010 (NORNERIO.Standard.Controls): the input controls, the footer, the input and task
+''' dialogs and the XLSX export/import. WinForms tests need a display (xvfb-run).
+''' </summary>
+Public Class Part010Tests
+
+    Private Shared Function Mitglied(Obj As Object, Name As String) As Object
+        Dim t = Obj.GetType()
+        While t IsNot Nothing
+            Const F As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.DeclaredOnly
+            Dim p = t.GetProperty(Name, F)
+            If p IsNot Nothing Then Return p.GetValue(Obj)
+            Dim fi = t.GetField(Name, F)
+            If fi IsNot Nothing Then Return fi.GetValue(Obj)
+            t = t.BaseType
+        End While
+        Throw New MissingMemberException(Obj.GetType().Name, Name)
+    End Function
+
+    Private Shared Function Auf(Of T As Control)(c As T) As Form
+        Dim f As New Form With {.ShowInTaskbar = False}
+        f.Controls.Add(c)
+        f.Show()
+        Application.DoEvents()
+        Return f
+    End Function
+
+    Private Shared Iterator Function AlleControls(c As Control) As IEnumerable(Of Control)
+        For Each k As Control In c.Controls
+            Yield k
+            For Each u In AlleControls(k)
+                Yield u
+            Next
+        Next
+    End Function
+
+    ' Job: an input field only keeps the allowed characters; typing "12a3" into a digits-only
+    ' field leaves the value "123" and reports the change.
+    <Fact>
+    Public Sub Eingabe_AllowedChars_StripsTypedCharacters()
+        Dim txt As New DevEx.EingabeText With {.AllowedChars = "0123456789"}
+        Using f = Auf(txt)
+            Dim geaendert As Integer = 0
+            AddHandler txt.ValueChanged, Sub(s) geaendert += 1
+            Dim editor = DirectCast(Mitglied(txt, "_TextBox"), Control)
+            editor.Text = "12a3"
+            Application.DoEvents()
+            Assert.Equal("123", txt.Value)
+            Assert.Equal("123", editor.Text)
+            Assert.True(geaendert > 0)
+        End Using
+    End Sub
+
+    ' Rule: a pick-only list (DropDownList) ignores a value when it has no entries at all.
+    <Fact>
+    Public Sub Eingabe_DropDownListWithoutEntries_IgnoresValue()
+        Dim cbo As New DevEx.EingabeComboListBox With {.FreieEingabe = False}
+        Using f = Auf(cbo)
+            Assert.Equal(DevEx.Eingabe.eType.DropDownList, cbo.Type)
+            cbo.Value = "Berlin"
+            Assert.Equal("", cbo.Value)
+        End Using
+    End Sub
+
+    ' Job: the caption set by the forms stands left of the field, which moves right by LabelWidth.
+    <Fact>
+    Public Sub Eingabe_LabelVisible_PutsFieldBehindCaption()
+        Dim txt As New DevEx.EingabeText With {.Width = 300, .Label = "Name", .LabelWidth = 80, .IsLabelVisible = True}
+        Using f = Auf(txt)
+            txt.PerformLayout()
+            Dim editor = DirectCast(Mitglied(txt, "_TextBox"), Control)
+            Assert.Equal(80, editor.Left)
+            Assert.True(editor.Right <= txt.Width, $"{editor.Left}+{editor.Width} > {txt.Width}")
+            txt.IsLabelVisible = False
+            txt.PerformLayout()
+            Assert.Equal(0, editor.Left)
+        End Using
+    End Sub
+
+    ' Job: the filter box filters its DataTable by the typed text and resolves a value to its
+    ' display text.
+    <Fact>
+    Public Sub FilterTextBox_FiltersDataTableByTypedText()
+        Dim dt As New DataTable
+        dt.Columns.Add("ID", GetType(Integer))
+        dt.Columns.Add("Name", GetType(String))
+        dt.Rows.Add(1, "Berlin")
+        dt.Rows.Add(2, "Bremen")
+        dt.Rows.Add(3, "Bernau")
+        dt.Rows.Add(4, "Hamburg")
+        Dim ftb As New FilterTextBox
+        Using f = Auf(ftb)
+            Assert.True(ftb.AddDataTable(dt, "Name", "ID", New List(Of String) From {"Name"}))
+            ftb.Refresh()
+            ftb.Value = "2"
+            Assert.Equal("Bremen", ftb.ValueText)
+            Dim eingabe = DirectCast(Mitglied(ftb, "txtEingabe"), Control)
+            eingabe.Text = "Ber"
+            GetType(FilterTextBoxStyle).GetMethod("SetFilter", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(ftb, New Object() {True})
+            Dim bs = DirectCast(Mitglied(ftb, "_BindingSource"), BindingSource)
+            Assert.Equal(2, bs.Count)
+        End Using
+    End Sub
+
+    ' Job: the footer hands its OK and Cancel clicks on as events; a hidden button is not shown.
+    <Fact>
+    Public Sub FormFooter_ButtonsRaiseEvents()
+        Dim fuss As New DevEx.FormFooter
+        Using f = Auf(fuss)
+            Dim ok = 0, abbruch = 0
+            AddHandler fuss.OKButtonClick, Sub() ok += 1
+            AddHandler fuss.CancelButtonClick, Sub() abbruch += 1
+            DirectCast(Mitglied(fuss, "cmdOK"), Button).PerformClick()
+            DirectCast(Mitglied(fuss, "cmdCancel"), Button).PerformClick()
+            Assert.Equal(1, ok)
+            Assert.Equal(1, abbruch)
+            fuss.ApplyButtonVisible = False
+            Application.DoEvents()
+            Assert.False(DirectCast(Mitglied(fuss, "cmdApply"), Control).Visible)
+        End Using
+    End Sub
+
+    ' Job: the input dialog takes a text and closes with OK through its footer.
+    <Fact>
+    Public Sub FrmInput_OK_ReturnsEnteredValue()
+        Using dlg As New DevEx.frmInput
+            dlg.InputType = DevEx.frmInput.eInputType.Textbox
+            Using t As New Timer With {.Interval = 300}
+                AddHandler t.Tick, Sub()
+                                       t.Stop()
+                                       dlg.Value = "Rotmilan"
+                                       Dim fuss = DirectCast(Mitglied(dlg, "FormFooter"), Control)
+                                       DirectCast(Mitglied(fuss, "cmdOK"), Button).PerformClick()
+                                   End Sub
+                t.Start()
+                Assert.Equal(DialogResult.OK, dlg.ShowDialog())
+            End Using
+            Assert.Equal("Rotmilan", dlg.Value)
+        End Using
+    End Sub
+
+    ' Job: the task dialog shows its buttons and returns the one clicked, with the tick box state.
+    <Fact>
+    Public Sub TaskDialog_ReturnsClickedButtonAndTick()
+        Using dlg As New DevEx.frmTaskDialog With {.Titel = "Test", .Hauptanweisung = "Löschen?", .Inhalt = "Der Datensatz wird gelöscht.",
+                                                   .Schaltflaechen = DevEx.eTaskDialogSchaltflaechen.Ja Or DevEx.eTaskDialogSchaltflaechen.Nein,
+                                                   .KaestchenText = "Nicht mehr fragen"}
+            AddHandler dlg.Shown, Sub() dlg.BeginInvoke(New Action(Sub()
+                                                                      Dim alle = AlleControls(dlg).ToList()
+                                                                      alle.OfType(Of CheckBox)().Single().Checked = True
+                                                                      alle.OfType(Of Button)().Single(Function(b) b.Text = "&Ja").PerformClick()
+                                                                  End Sub))
+            Assert.Equal(DevEx.eTaskDialogErgebnis.Ja, DevEx.clsTaskDialog.Zeige(dlg, CObj(Nothing)))
+            Assert.True(dlg.KaestchenAngehakt)
+        End Using
+    End Sub
+
+    ' Error path: a closed host window cannot own the dialog; a yes/no question then counts as
+    ' "no" and nothing is shown.
+    <Fact>
+    Public Sub TaskDialog_DisposedHost_AnswersNo()
+        Dim wirt As New Form
+        wirt.Dispose()
+        Assert.Equal(DialogResult.No, DevEx.clsTaskDialog.ZeigeMeldung(wirt, "Frage", "Inhalt", "", MessageBoxButtons.YesNo, MessageBoxIcon.Question))
+        Assert.False(DevEx.clsTaskDialog.ZeigeFrage(wirt, "Frage"))
+    End Sub
+
+    ' Job: a table is written to an XLSX file and read back with its columns and values.
+    <Fact>
+    Public Sub Xlsx_WriteAndReadBack()
+        Dim dt As New DataTable("Arten")
+        dt.Columns.Add("Art", GetType(String))
+        dt.Columns.Add("Anzahl", GetType(Integer))
+        dt.Rows.Add("Rotmilan", 3)
+        dt.Rows.Add("Uhu & Kauz <selten>", 12)
+        Dim datei = Path.Combine(Path.GetTempPath(), "p010_" & Guid.NewGuid().ToString("N") & ".xlsx")
+        Try
+            Dim x As New clsXLSX
+            Assert.True(x.DataTableToExcel(dt, datei, "Arten"))
+            Assert.Contains("Arten", x.GetExcelSheetNames(datei))
+            Dim gelesen = x.ExcelToDataTable(datei, "Arten")
+            Assert.Equal(2, gelesen.Rows.Count)
+            Assert.Equal(New List(Of String) From {"Art", "Anzahl"}, gelesen.Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName).ToList())
+            Assert.Equal("Uhu & Kauz <selten>", gelesen.Rows(1)("Art").ToString())
+            Assert.Equal("12", gelesen.Rows(1)("Anzahl").ToString())
+        Finally
+            If File.Exists(datei) Then File.Delete(datei)
+        End Try
+    End Sub
+
+    ' Rule: columns excluded for the export are left out of the file, captions replace the names.
+    <Fact>
+    Public Sub Xlsx_ExcludedColumnsAndCaptions()
+        Dim dt As New DataTable("T")
+        dt.Columns.Add("ID", GetType(Integer))
+        dt.Columns.Add("Name", GetType(String))
+        dt.Rows.Add(1, "A")
+        Dim datei = Path.Combine(Path.GetTempPath(), "p010_" & Guid.NewGuid().ToString("N") & ".xlsx")
+        Try
+            Dim x As New clsXLSX
+            x.ExcludeColumns_Add("ID")
+            x.ColumnCaptions_Add("Name", "Bezeichnung")
+            Assert.True(x.DataTableToExcel(dt, datei, "T"))
+            Assert.Equal(New List(Of String) From {"Bezeichnung"}, x.GetExcelSheetColumnNames(datei, "T"))
+        Finally
+            If File.Exists(datei) Then File.Delete(datei)
+        End Try
+    End Sub
+
+    ' Job: a sheet is written as .ods and read back; the caption row gives the column names.
+    <Fact>
+    Public Sub Ods_WriteAndReadBack()
+        Dim dt As New DataTable("Arten")
+        dt.Columns.Add("ID", GetType(Integer))
+        dt.Columns.Add("Art", GetType(String))
+        dt.Rows.Add(1, "Uhu & Kauz <selten>")
+        dt.Rows.Add(2, "Rotmilan")
+        Dim datei = Path.Combine(Path.GetTempPath(), "p010_" & Guid.NewGuid().ToString("N") & ".ods")
+        Try
+            Dim o As New clsODS
+            o.ExcludeColumns_Add(" id ")
+            o.ColumnCaptions_Add("Art", "Artname")
+            Assert.True(o.DataTableToODS(dt, datei))
+            Dim gelesen = o.ODSToDataTable(datei, "Arten")
+            Assert.Equal(New List(Of String) From {"Artname"}, gelesen.Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName).ToList())
+            Assert.Equal(2, gelesen.Rows.Count)
+            Assert.Equal("Uhu & Kauz <selten>", gelesen.Rows(0)(0).ToString())
+        Finally
+            If File.Exists(datei) Then File.Delete(datei)
+        End Try
+    End Sub
+
+    ' Rule: writing a second sheet into an existing file keeps the first; a missing file gives Nothing.
+    <Fact>
+    Public Sub Ods_SecondSheetKeepsFirst_MissingFileNothing()
+        Dim a As New DataTable("A") : a.Columns.Add("X") : a.Rows.Add("1")
+        Dim b As New DataTable("B") : b.Columns.Add("Y") : b.Rows.Add("2")
+        Dim datei = Path.Combine(Path.GetTempPath(), "p010_" & Guid.NewGuid().ToString("N") & ".ods")
+        Try
+            Dim o As New clsODS
+            Assert.Null(o.GetTableNames(datei))
+            Assert.True(o.DataTableToODS(a, datei))
+            Assert.True(o.DataTableToODS(b, datei))
+            Assert.Equal(New List(Of String) From {"A", "B"}, o.GetTableNames(datei))
+            Assert.Null(o.ODSToDataTable(datei, "C"))
+        Finally
+            If File.Exists(datei) Then File.Delete(datei)
+        End Try
+    End Sub
+
+    ' Job: the connection panel takes a server login and hands it back as DataBaseConnectionProperties.
+    <Fact>
+    Public Sub DataBaseConnectionDialog_ValuesRoundTrip()
+        Dim d As New DataBaseConnectionDialog
+        Dim f = Auf(d)
+        Try
+            d.Values = New DataBaseConnectionProperties With {.ServerName = " localhost ",
+                .IntegratedSecurity = False, .UserID = "postgres", .Password = "geheim", .SavePassword = True}
+            d.InitialCatalog = "mbcs_test"
+            Dim v = d.Values
+            Assert.Equal("localhost", v.ServerName)
+            Assert.Equal("mbcs_test", v.InitialCatalog)
+            Assert.False(v.IntegratedSecurity)
+            Assert.Equal("postgres", v.UserID)
+            Assert.Equal("geheim", v.Password)
+            Assert.True(v.SavePassword)
+            ' Rule: another server name makes the chosen database stale, so it is cleared.
+            d.ServerName = "127.0.0.1"
+            Assert.Equal("", d.Values.InitialCatalog)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    ' Rule: with the compact file not allowed the panel stays in server mode, so SDFFile reads empty.
+    <Fact>
+    Public Sub DataBaseConnectionDialog_SdfNotAllowedStaysServer()
+        Dim d As New DataBaseConnectionDialogStyle
+        Dim f = Auf(d)
+        Try
+            Dim datei = Path.GetTempFileName()
+            d.AllowSDFDatabase = False
+            d.Values = New DataBaseConnectionProperties With {.ServerName = "localhost", .AttachDBFilename = datei}
+            Assert.Equal("", d.SDFFile)
+            Assert.Equal("localhost", d.Values.ServerName)
+            Assert.Equal("", d.Values.AttachDBFilename)
+            File.Delete(datei)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    ' Job: the path bar lists entries as a chain and reports the key of a clicked entry.
+    <Fact>
+    Public Sub Pfadleiste_ClickReportsKey()
+        Dim p As New NORNERIO.Standard.Controls.DevEx.Pfadleiste
+        Dim f = Auf(p)
+        Try
+            Dim gewaehlt As String = Nothing
+            AddHandler p.EintragGewaehlt, Sub(k) gewaehlt = k
+            p.Hinzufuegen("Projekt", "1")
+            p.Hinzufuegen("Ordner", "2")
+            Assert.Null(gewaehlt)
+            Dim pfad = CType(Mitglied(p, "_Pfad"), DevExpress.XtraEditors.BreadCrumbEdit)
+            Dim wurzel = pfad.Properties.Nodes(0)
+            Assert.Equal("Ordner", wurzel.ChildNodes(0).Caption)
+            pfad.PerformNodeClick(wurzel)
+            Assert.Equal("1", gewaehlt)
+            p.Leeren()
+            Assert.True(p.IstLeer)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    ' Job: the splitter shows or folds away its second panel.
+    <Fact>
+    Public Sub SplitterEx_Panel2Zeigen()
+        Dim s As New NORNERIO.Standard.Controls.DevEx.SplitterEx With {.Dock = DockStyle.Fill}
+        Dim f = Auf(s)
+        Try
+            s.Panel2Zeigen(False)
+            Assert.True(s.Panel2Collapsed)
+            Assert.True(s.IsPanelCollapsed)
+            s.Panel2Zeigen(True)
+            Assert.False(s.Panel2Collapsed)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    ' Job: the info bar shows a caption and value per cell; a blank cell is hidden, a cell outside 0..2 ignored.
+    <Fact>
+    Public Sub InfoBar_SetTextShowsAndHidesCells()
+        Dim b As New NORNERIO.Standard.Controls.DevEx.InfoBar
+        Dim f = Auf(b)
+        Try
+            b.SetText(0, 1, " Art ", " Uhu ")
+            b.SetText(3, 0, "X", "Y")
+            Dim item = CType(CType(Mitglied(b, "_Elemente"), Array).GetValue(0, 1), DevExpress.XtraLayout.LayoutControlItem)
+            Assert.Equal("Art", item.Text)
+            Assert.Equal(DevExpress.XtraLayout.Utils.LayoutVisibility.Always, item.Visibility)
+            b.SetText(0, 1, "", "")
+            Assert.NotEqual(DevExpress.XtraLayout.Utils.LayoutVisibility.Always, item.Visibility)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    ' Job: the DevEx input field takes typed text as its trimmed value.
+    <Fact>
+    Public Sub EingabeDev_TypedTextBecomesValue()
+        Dim e As New NORNERIO.Standard.Controls.DevEx.EingabeDev With {.Type = NORNERIO.Standard.Controls.DevEx.EingabeDev.eType.Textbox}
+        Dim f = Auf(e)
+        Try
+            Dim gemeldet = 0
+            AddHandler e.ValueChanged, Sub(s) gemeldet += 1
+            e.Value = " Rotmilan "
+            Assert.Equal("Rotmilan", e.Value)
+            e.Value = "ROTMILAN"
+            Assert.Equal("Rotmilan", e.Value)
+            Assert.Equal(1, gemeldet)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    ' Job: the paint-API watch switches on once and off again.
+    <Fact>
+    Public Sub PaintApiDiagnose_OnAndOff()
+        Try
+            Assert.True(NORNERIO.Standard.Controls.DevEx.clsPaintApiDiagnose.Aktivieren())
+            Assert.True(NORNERIO.Standard.Controls.DevEx.clsPaintApiDiagnose.IsAktiv)
+        Finally
+            NORNERIO.Standard.Controls.DevEx.clsPaintApiDiagnose.Deaktivieren()
+        End Try
+        Assert.False(NORNERIO.Standard.Controls.DevEx.clsPaintApiDiagnose.IsAktiv)
+    End Sub
+
+    ' Job: tree nodes are found by key (any case), show their text, and a removed subtree frees its keys.
+    <Fact>
+    Public Sub Baumknoten_KeysTextAndRemoval()
+        Dim baum As New DevExpress.XtraTreeList.TreeList
+        Dim spalte As New DevExpress.XtraTreeList.Columns.TreeListColumn With {.FieldName = "Name"}
+        baum.Columns.Add(spalte)
+        Dim f = Auf(baum)
+        Try
+            Dim k As New NORNERIO.Standard.Controls.DevEx.Baumknoten(baum, spalte)
+            Dim land = k.Anlegen("DE", "Deutschland", Nothing)
+            Dim kreis = k.Anlegen("DE-01", "Kreis 1", land)
+            k.PlatzhalterAnlegen(kreis)
+            Assert.Same(kreis, k.Knoten("de-01"))
+            Assert.Same(kreis, k.KindVorhanden("DE-01", land))
+            Assert.Null(k.KindVorhanden("DE-01", Nothing))
+            Assert.Equal("Kreis 1", k(kreis))
+            Assert.True(k.IstPlatzhalter(CType(kreis.Nodes(0), DevExpress.XtraTreeList.Nodes.TreeListNode)))
+            k(kreis) = "Kreis Eins"
+            Assert.Equal("Kreis Eins", kreis.Text)
+            k.KinderEntfernen(land)
+            Assert.Null(k.Knoten("DE-01"))
+            Assert.Equal(0, land.Nodes.Count)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    ' Job: the SQL editor colours keywords per line; bold strings get their own painter.
+    <Fact>
+    Public Sub SqlEditEx_HighlightsKeywordsAndStrings()
+        Dim s As New NORNERIO.Standard.Controls.DevEx.SqlEditEx With {.Size = New System.Drawing.Size(400, 100)}
+        Dim f = Auf(s)
+        Try
+            s.Text = "select name" & vbCrLf & "from t where x = 'a'"
+            Application.DoEvents()
+            s.Neuzeichnen()
+            Dim bloecke = s.Feld.HighlightBlocks
+            Dim schluessel = bloecke.FirstOrDefault(Function(b) b.StartIndex = 0)
+            Assert.NotNull(schluessel)
+            Assert.Equal("select", schluessel.Text.ToLower())
+            Assert.Equal(System.Drawing.Color.Blue.ToArgb(), schluessel.ForeColor.ToArgb())
+            Dim zweite = bloecke.FirstOrDefault(Function(b) b.Text.ToLower() = "from")
+            Assert.NotNull(zweite)
+            Assert.Equal(s.Text.IndexOf(vbCrLf) + 2, zweite.StartIndex)
+            Dim kette = bloecke.FirstOrDefault(Function(b) b.Text = "'a'")
+            Assert.NotNull(kette)
+            Assert.IsType(Of NORNERIO.Standard.Controls.DevEx.SqlLexemMaler)(kette.Painter)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    ' Job: the wizard steps through its pages; on the last page Finish replaces Next; BeforeNext can refuse.
+    <Fact>
+    Public Sub WizardEx_StepsAndFinish()
+        Dim w As New NORNERIO.Standard.Controls.DevEx.WizardEx
+        Dim f = Auf(w)
+        Try
+            Dim s1 = w.SeiteHinzufuegen("Eins", "Start")
+            Dim s2 = w.SeiteHinzufuegen("Zwei")
+            Dim sperren = False
+            AddHandler w.BeforeNext, Sub(o, e) e.Cancel = sperren
+            Assert.Same(s1, w.SelectedPage)
+            w.Weiter()
+            Assert.Same(s2, w.SelectedPage)
+            Assert.True(s2.AllowFinish)
+            w.Zurueck()
+            sperren = True
+            w.Weiter()
+            Assert.Same(s1, w.SelectedPage)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    ' Rule: with a page sequence Next jumps to the set successor and Back returns along the same path.
+    <Fact>
+    Public Sub WizardEx_SequenceAndHistory()
+        Dim w As New NORNERIO.Standard.Controls.DevEx.WizardEx
+        Dim f = Auf(w)
+        Try
+            Dim s1 = w.SeiteHinzufuegen("Eins")
+            Dim s2 = w.SeiteHinzufuegen("Zwei")
+            Dim s3 = w.SeiteHinzufuegen("Drei")
+            w.FolgeseiteSetzen(s1, s3)
+            w.Weiter()
+            Assert.Same(s3, w.SelectedPage)
+            Assert.True(s3.AllowFinish)
+            w.Zurueck()
+            Assert.Same(s1, w.SelectedPage)
+            Assert.False(s1.AllowFinish)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    ' Job: the film strip shows one thumbnail per image; a click selects it once (a second click raises nothing).
+    <Fact>
+    Public Sub ImageFilmStrip_ClickSelectsImage()
+        Dim strip As New NORNERIO.Standard.Controls.DevEx.ImageFilmStrip With {.Size = New System.Drawing.Size(400, 120)}
+        Dim f = Auf(strip)
+        Try
+            strip.AddImage(New System.Drawing.Bitmap(40, 30), "Eins")
+            strip.AddImage(New System.Drawing.Bitmap(30, 40), "Zwei")
+            strip.GenerateThumbs()
+            Dim gemeldet = 0
+            AddHandler strip.ImageSelected, Sub(b) gemeldet += 1
+            Dim gc = CType(Mitglied(strip, "GalleryControl"), DevExpress.XtraBars.Ribbon.GalleryControl)
+            Assert.Equal(2, gc.Items.Count)
+            Dim zweites = gc.Gallery.Groups(0).Items.First(Function(i) CInt(i.Value) = 1)
+            gc.Gallery.PerformItemClick(zweites)
+            Assert.Equal(1, strip.SelectedImageID)
+            Assert.True(zweites.Checked)
+            gc.Gallery.PerformItemClick(zweites)
+            Assert.Equal(1, gemeldet)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+End Class

@@ -1,0 +1,204 @@
+Imports NORNERIO.Standard.Components
+
+<Collection("Part014")>
+Public Class Part014Tests
+
+    Private Shared Function Connect() As Npgsql.NpgsqlConnection
+        Dim acc As New clsAccess
+        Return CType(acc.ConnectDataBase_ConnectionString("Provider=NPGSQL;" & TestDb.ConnectionString), Npgsql.NpgsqlConnection)
+    End Function
+
+    <Fact>
+    Public Sub PostgreSqlConnectCreateTableAndQuery()
+        Dim acc As New clsAccess
+        Dim cn = Connect()
+        Assert.NotNull(cn)
+        Dim sTable As String = "t014_" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Try
+            acc.Execute(cn, "CREATE TABLE " & sTable & " (id integer PRIMARY KEY, name varchar(20))")
+            acc.Execute(cn, "INSERT INTO " & sTable & " VALUES (1, 'eins'), (2, 'zwei')")
+            Assert.True(acc.ExistTable(cn, sTable))
+            ' ExistIndex sends table and field as parameters
+            Assert.Equal(sTable & "_pkey", acc.ExistIndex(cn, sTable, "id"))
+            Assert.Equal("", acc.ExistIndex(cn, sTable, "name"))
+            Dim ds = acc.GetDataSet(cn, "SELECT name FROM " & sTable & " ORDER BY id")
+            Assert.Equal({"eins", "zwei"}, ds.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) CStr(r("name"))).ToArray())
+        Finally
+            acc.Execute(cn, "DROP TABLE IF EXISTS " & sTable)
+            cn.Close()
+        End Try
+        Assert.False(acc.ExistTable(cn, sTable))
+    End Sub
+
+    <Fact>
+    Public Sub EncryptedConnectionStringConnectsToo()
+        Dim acc As New clsAccess
+        Dim sEnc As String = acc.ConnectionString_Encrypt("Provider=NPGSQL;" & TestDb.ConnectionString)
+        Assert.StartsWith("Encrypted|", sEnc)
+        Assert.DoesNotContain("Password", sEnc)
+        Dim cn = TryCast(acc.ConnectDataBase_ConnectionString(sEnc), Npgsql.NpgsqlConnection)
+        Assert.NotNull(cn)
+        Assert.Equal(NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL, acc.DBMS(cn))
+    End Sub
+
+End Class
+
+<Collection("Part014")>
+Public Class Part014LicenseTests
+
+    <Fact>
+    Public Sub CdKeyCheckRefusesInvalidKeys()
+        Dim lic As New clsAppLic("MBCS_Test014", 4711)
+        Assert.False(lic.CheckCDKey("not-a-key"))
+        Assert.False(lic.CheckCDKey("AAAAA-AAAAA-AAAAA-AAAAA-AAAAA"))
+    End Sub
+
+    <Fact>
+    Public Sub OnlineActivationIsRefusedByTheLocalService()
+        Using srv As New LicenseServiceStandIn.LicenseServer(8089)
+            srv.Start()
+            Dim lic As New clsAppLic("MBCS_Test014", 4711)
+            Dim res = lic.TryActivate("AAAAA-AAAAA-AAAAA-AAAAA-AAAAA", "Max", "Muster", "Test")
+            Assert.Equal(clsAppLic.OnlineLicStat.eNoLicense, res)
+            Assert.Contains("AppActivateEx", srv.Requests)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LicenseDatabaseWithoutLicenseIsRefused()
+        Dim dbl As New clsDataBaseLicense("MBCS_Test014", 1)
+        Assert.True(dbl.SetConnectionFromConnectionString("Provider=NPGSQL;" & TestDb.ConnectionString, False))
+        Assert.True(dbl.CreateBataBaseStructure())
+        Assert.False(dbl.CheckLicenseData())
+        ' a .melrevikLicense file that is no licence is not imported
+        Dim sFile As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid.ToString("N") & ".melrevikLicense")
+        IO.File.WriteAllText(sFile, "<License><GUID_License>{00000000-0000-0000-0000-000000000000}</GUID_License></License>")
+        Try
+            Dim bImported As Boolean
+            Try
+                bImported = dbl.Import_LicenseFile(sFile)
+            Catch ex As Exception
+                bImported = False
+            End Try
+            Assert.False(bImported)
+            Assert.False(dbl.CheckLicenseData())
+        Finally
+            IO.File.Delete(sFile)
+        End Try
+    End Sub
+
+End Class
+
+<Collection("Part014")>
+Public Class Part014FormTests
+
+    <Fact>
+    Public Sub WaitingFormShowsOnItsOwnThreadAndCloses()
+        Dim frm As New NORNERIO.Standard.Components.Forms.frmWaitingForm("Bitte warten") With {.InfoText = "Daten werden geladen"}
+        Dim wait As New NORNERIO.Standard.Components.Forms.clsWaitingForm(frm)
+        Dim t0 = DateTime.Now
+        While Not (frm.IsHandleCreated AndAlso frm.Visible) AndAlso (DateTime.Now - t0).TotalSeconds < 10
+            Threading.Thread.Sleep(50)
+        End While
+        Assert.True(frm.Visible)
+        wait.Dispose()
+        Assert.True(frm.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub SplashStepsItsProgress()
+        Using frm As New NORNERIO.Standard.Components.Forms.frmSplash
+            frm.ProgressMin = 0
+            frm.ProgressMax = 10
+            frm.ProgressStep = 2
+            frm.InfoApplikation = "MultiBaseCS"
+            frm.Show()
+            Application.DoEvents()
+            frm.ProgressPerformStep()
+            frm.ProgressPerformStep()
+            Assert.Equal(4, frm.ProgressValue)
+            frm.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LogViewerListsLogsAddedBeforeAndAfterShowing()
+        Using frm As New NORNERIO.Standard.Components.Forms.frmShowLogsSimple
+            frm.AddLog("erste Zeile")
+            frm.Show()
+            Application.DoEvents()
+            frm.AddLog("zweite Zeile")
+            Dim lst = CType(frm.Controls.Find("lstItems", True)(0), ListBox)
+            Assert.Equal({"erste Zeile", "zweite Zeile"}, lst.Items.Cast(Of String).ToArray())
+            frm.Close()
+        End Using
+    End Sub
+
+End Class
+
+<Collection("Part014")>
+Public Class Part014UserTests
+
+    <Fact>
+    Public Sub DatabaseUserIsAddedListedAndLogsInOnlyWithItsPassword()
+        Dim acc As New clsAccess
+        Dim cn = CType(acc.ConnectDataBase_ConnectionString("Provider=NPGSQL;" & TestDb.ConnectionString), Npgsql.NpgsqlConnection)
+        Dim sTable As String = "tusr014_" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Try
+            acc.Execute(cn, "CREATE TABLE " & sTable & " (ID_User integer PRIMARY KEY, Username varchar(50), Password varchar(200), WinAuth integer, WinGroup integer, Remark varchar(200), LastLogin timestamp, Locked integer, LoginErrors integer)")
+            acc.Execute(cn, "CREATE TABLE " & sTable & "_Rights (ID_User integer, ID_Right integer, Operation integer, Status integer)")
+            Dim u As New clsDatabaseUser(cn, sTable)
+            Assert.True(u.CreateNewUser("Meier", "geheim", False, False, "Test"))
+            Assert.False(New clsDatabaseUser(cn, sTable).CreateNewUser("MEIER", "x", False, False, ""))
+            Assert.True(u.SetUserRight(5, clsDatabaseUser.Editing_Status.ReadWrite, 0))
+            ' the list the login form fills
+            Dim ds = acc.GetDataSet(cn, "SELECT Username FROM " & sTable & " WHERE WinAuth=0 ORDER BY Username")
+            Assert.Equal({"Meier"}, ds.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray())
+
+            Dim err As clsDatabaseUser.eLoginError
+            Dim l As New clsDatabaseUser(cn, sTable)
+            Assert.False(l.LoginDBUser("Meier", "falsch", err))
+            Assert.Equal(clsDatabaseUser.eLoginError.WrongPassword, err)
+            Assert.False(l.LoginDBUser("Niemand", "geheim", err))
+            Assert.Equal(clsDatabaseUser.eLoginError.NoUser, err)
+            Assert.True(l.LoginDBUser("meier", "geheim", err))
+            Assert.Equal(clsDatabaseUser.eLoginError.LoginOk, err)
+            Assert.NotEqual(Date.MinValue, l.LastLogin)
+            Assert.Equal(CInt(clsDatabaseUser.Editing_Status.ReadWrite), l.GetUserRight(5, 0))
+            Assert.Equal(CInt(clsDatabaseUser.Editing_Status.NoAccess), l.GetUserRight(6, 0))
+            ' the password is not stored in clear text
+            Assert.NotEqual("geheim", CStr(acc.ExecuteScalar(cn, "SELECT Password FROM " & sTable)))
+        Finally
+            acc.Execute(cn, "DROP TABLE IF EXISTS " & sTable)
+            acc.Execute(cn, "DROP TABLE IF EXISTS " & sTable & "_Rights")
+            cn.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AccountIsLockedAfterThreeWrongPasswords()
+        Dim acc As New clsAccess
+        Dim cn = CType(acc.ConnectDataBase_ConnectionString("Provider=NPGSQL;" & TestDb.ConnectionString), Npgsql.NpgsqlConnection)
+        Dim sTable As String = "tusr014_" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Try
+            acc.Execute(cn, "CREATE TABLE " & sTable & " (ID_User integer PRIMARY KEY, Username varchar(50), Password varchar(200), WinAuth integer, WinGroup integer, Remark varchar(200), LastLogin timestamp, Locked integer, LoginErrors integer)")
+            Assert.True(New clsDatabaseUser(cn, sTable).CreateNewUser("Admin", "pw", False, False, ""))
+            Dim err As clsDatabaseUser.eLoginError
+            Dim u As New clsDatabaseUser(cn, sTable)
+            For i As Integer = 1 To clsDatabaseUser.MaxLoginErrors
+                Assert.False(u.LoginDBUser("Admin", "bad", err))
+            Next
+            Assert.True(u.Locked)
+            Assert.False(u.LoginDBUser("Admin", "pw", err))
+            Assert.Equal(clsDatabaseUser.eLoginError.AccountLocked, err)
+            ' unlocking as frmEditUser does lets the right password in again
+            u.Locked = False
+            u.LoginErrors = 0
+            Assert.True(New clsDatabaseUser(cn, sTable).LoginDBUser("Admin", "pw", err))
+        Finally
+            acc.Execute(cn, "DROP TABLE IF EXISTS " & sTable)
+            cn.Close()
+        End Try
+    End Sub
+
+End Class

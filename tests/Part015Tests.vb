@@ -1,0 +1,143 @@
+Imports NORNERIO.Standard.GIS
+
+' Part 015 (NORNERIO.Standard.GIS): coordinate transformation through clsProjection / clsCoordinateSystems.
+Public Class Part015Tests
+
+    <Fact>
+    Public Sub ProjectPoint_WGS84_To_UTM32_And_Back()
+        Dim proj As New clsProjection()
+        Dim x As Double = 9.0, y As Double = 51.0
+        Assert.True(proj.ProjectPoint(x, y, 4326, 25832))
+        ' on the zone's central meridian (9° E) the easting is the false easting
+        Assert.Equal(500000.0, x, 0)
+        Assert.InRange(y, 5649000.0, 5652000.0)
+        Assert.True(proj.ProjectPoint(x, y, 25832, 4326))
+        Assert.Equal(9.0, x, 5)
+        Assert.Equal(51.0, y, 5)
+    End Sub
+
+    <Fact>
+    Public Sub ProjectPoint_WGS84_To_LAEA_Origin()
+        Dim proj As New clsProjection()
+        Dim c As New NetTopologySuite.Geometries.Coordinate(10.0, 52.0)
+        Assert.True(proj.ProjectPoint(c, 4326, 3035))
+        Assert.Equal(4321000.0, c.X, 0)
+        Assert.Equal(3210000.0, c.Y, 0)
+    End Sub
+
+    <Fact>
+    Public Sub ProjectPoint_UnknownEpsg_IsRefused()
+        Dim proj As New clsProjection()
+        Dim c As New NetTopologySuite.Geometries.Coordinate(10.0, 52.0)
+        Assert.False(proj.ProjectPoint(c, 4326, 12345))
+        Assert.False(proj.ProjectPoint(c, 0, 4326))
+        Assert.Equal(10.0, c.X)
+    End Sub
+
+    <Fact>
+    Public Sub ProjectPointWGS84ToGK_OutsideGermanZones_IsRefused()
+        Dim proj As New clsProjection()
+        Dim x As Double = 30.0, y As Double = 52.0
+        Assert.False(proj.ProjectPointWGS84ToGK(x, y))
+        x = 12.0
+        Assert.True(proj.ProjectPointWGS84ToGK(x, y))
+        ' 12° E in WGS84 lies ~100 m east of the DHDN (Potsdam) central meridian: the datum shift is applied
+        Assert.InRange(x, 4500050.0, 4500150.0)
+    End Sub
+
+    <Fact>
+    Public Sub GetEPSGFromProj4String_IgnoresParameterOrder()
+        Dim cs As New clsCoordinateSystems()
+        Assert.Equal(25833, cs.GetEPSGFromProj4String("+units=m +zone=33 +datum=WGS84 +no_defs +ellps=GRS80 +proj=utm"))
+    End Sub
+
+    <Fact>
+    Public Sub GetEPSGFromESRIString_FindsGaussKruegerZone4()
+        Dim cs As New clsCoordinateSystems()
+        Assert.Equal(31468, cs.GetEPSGFromESRIString(cs.GetESRIString(31468)))
+    End Sub
+
+    <Fact>
+    Public Sub Bundesland_FromPoint_CityStateBeatsSurroundingState()
+        Dim bl As New clsBundesland(NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Deutschland)
+        Dim wgs As String = clsCoordinateSystems.Proj4_WGS84
+        Assert.Equal(NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Berlin, bl.BundeslandFromPoint(New NetTopologySuite.Geometries.Coordinate(13.4, 52.5), wgs))
+        Assert.Equal(NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Other_Region, bl.BundeslandFromPoint(New NetTopologySuite.Geometries.Coordinate(2.35, 48.85), wgs))
+    End Sub
+
+    <Fact>
+    Public Sub Bundesland_TK25Sheets_ComeFromItsRectangle()
+        Dim saar As New clsBundesland(NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Saarland)
+        Dim sheets = saar.TK25RasterNums
+        Assert.NotEmpty(sheets)
+        ' Saarbrücken lies on sheet 6708
+        Assert.Contains(6708, sheets)
+    End Sub
+
+    <Fact>
+    Public Sub GooglePlus_EncodeDecode_RoundTrip_AndShortCodeRefused()
+        Dim f As New clsFunctions()
+        Dim code As String = f.GooglePlus_Encode(13.4, 52.5)
+        Assert.True(f.GooglePlus_CanDecode(code))
+        Dim c = f.GooglePlus_DecodeToCoordinate(code)
+        Assert.Equal(13.4, c.X, 3)
+        Assert.Equal(52.5, c.Y, 3)
+        Assert.False(f.GooglePlus_CanDecode(code.Substring(4)))
+    End Sub
+
+    <Fact>
+    Public Sub GPX_SaveAndLoad_Track()
+        Dim file As String = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "part015_" & Guid.NewGuid.ToString("N") & ".gpx")
+        Try
+            Dim gpx As New clsGPX()
+            Dim line = New NetTopologySuite.Geometries.GeometryFactory().CreateLineString(New NetTopologySuite.Geometries.Coordinate() {
+                New NetTopologySuite.Geometries.Coordinate(12.0, 54.0), New NetTopologySuite.Geometries.Coordinate(12.1, 54.1), New NetTopologySuite.Geometries.Coordinate(12.2, 54.05)})
+            Assert.True(gpx.AddItem(line, "Track 1"))
+            Assert.True(gpx.SaveGPXFile(file))
+            Dim back As New clsGPX()
+            Assert.True(back.LoadGPXFile(file))
+            Assert.Equal(1, back.Count_LineString)
+        Finally
+            If System.IO.File.Exists(file) Then System.IO.File.Delete(file)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub WMSService_GetMap_BuildsRequestForExtent_AndFetchesImage()
+        Dim port As Integer
+        Dim probe As New System.Net.Sockets.TcpListener(System.Net.IPAddress.Loopback, 0)
+        probe.Start() : port = CType(probe.LocalEndpoint, System.Net.IPEndPoint).Port : probe.Stop()
+        Dim listener As New System.Net.HttpListener()
+        listener.Prefixes.Add("http://127.0.0.1:" & port & "/wms/")
+        listener.Start()
+        Dim query As String = Nothing
+        Dim server = System.Threading.Tasks.Task.Run(
+            Sub()
+                Dim ctx = listener.GetContext()
+                query = ctx.Request.Url.Query
+                Dim png As Byte()
+                Using bmp As New System.Drawing.Bitmap(20, 10), ms As New System.IO.MemoryStream()
+                    bmp.Save(ms, System.Drawing.Imaging.ImageFormat.Png) : png = ms.ToArray()
+                End Using
+                ctx.Response.ContentType = "image/png"
+                ctx.Response.OutputStream.Write(png, 0, png.Length)
+                ctx.Response.Close()
+            End Sub)
+        Try
+            Dim svc As New clsWMSService With {.BasisURL = "http://127.0.0.1:" & port & "/wms/service", .Layer = "TK25", .SRS = "EPSG:25832"}
+            svc.SetSize(20, 10)
+            ' the extent is given in WGS84 and asked of the service in its own system (UTM 32)
+            Assert.True(svc.SetArea(New DotSpatial.Data.Extent(8.9, 50.9, 9.1, 51.0), clsCoordinateSystems.Proj4_WGS84, True))
+            Assert.True(server.Wait(5000))
+            Assert.Contains("REQUEST=GetMap", query)
+            Assert.Contains("LAYERS=TK25", query)
+            Assert.Contains("WIDTH=20&HEIGHT=10", query)
+            Assert.True(svc.ImageValid)
+            Assert.Equal(20, svc.Image.Width)
+            Assert.InRange(svc.ImageExtent.MinX, 490000.0, 500000.0)
+            Assert.InRange(svc.ImageExtent.MaxY, 5649000.0, 5651000.0)
+        Finally
+            listener.Stop()
+        End Try
+    End Sub
+End Class
