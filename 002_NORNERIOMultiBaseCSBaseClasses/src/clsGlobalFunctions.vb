@@ -29,4 +29,22 @@ Partial Public Class clsGlobalFunctions
         Return ID_Art > cID_Art_NichtKartiert_Base AndAlso ID_Art <= cID_Art_NichtKartiert_Base + 10
     End Function
 
+    ' 025's helpers (NORNERIO.Standard.BaseClasses.clsGlobalFunctions, not imported: see the .vbproj) that
+    ' the files call unqualified.
+    Public Shared Function CDbl_DE(ByVal Value As Object) As Double
+        Return NORNERIO.Standard.BaseClasses.clsGlobalFunctions.CDbl_DE(Value)
+    End Function
+
+    Public Overloads Shared Function Contains(ByVal list As List(Of String), ByVal value As String, Optional ignoreCase As Boolean = True) As Boolean
+        Return NORNERIO.Standard.BaseClasses.clsGlobalFunctions.Contains(list, value, ignoreCase)
+    End Function
+
+    Public Overloads Shared Function Contains(ByVal list As NORNERIO.Standard.BaseClasses.clsCollection, ByVal value As String, Optional ignoreCase As Boolean = True) As Boolean
+        Return NORNERIO.Standard.BaseClasses.clsGlobalFunctions.Contains(list, value, ignoreCase)
+    End Function
+
+    Public Shared Sub RemoveItem(ByVal list As List(Of String), ByVal value As String, Optional ignoreCase As Boolean = True)
+        NORNERIO.Standard.BaseClasses.clsGlobalFunctions.RemoveItem(list, value, ignoreCase)
+    End Sub
+
 End Class

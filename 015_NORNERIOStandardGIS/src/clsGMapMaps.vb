@@ -208,8 +208,8 @@ Public Class clsGMapMaps
                             ' stays 0 and the row is skipped.
                             If IsNumeric(NZ(Row("SRS"), "").ToString.Replace("EPSG:", "")) = True Then EPSG = NZ(Row("SRS"), "").ToString.Replace("EPSG:", "")
                             If EPSG = 0 Then Continue For
-                            TopLeftLon = CDbl_DE(NZ(Row("xMinBBox"), 0))
-                            TopLeftLat = CDbl_DE(NZ(Row("yMinBBox"), 0))
+                            TopLeftLon = BaseClasses.clsGlobalFunctions.CDbl_DE(NZ(Row("xMinBBox"), 0))
+                            TopLeftLat = BaseClasses.clsGlobalFunctions.CDbl_DE(NZ(Row("yMinBBox"), 0))
                             ' The native corner values are copied before ProjectPoint turns the
                             ' Lon/Lat variables into WGS84 degrees. The copies give the extent and
                             ' the grid origin; the projected values give the lat/long bounds.
@@ -217,8 +217,8 @@ Public Class clsGMapMaps
                             TopLeftY = TopLeftLat
                             Proj.ProjectPoint(TopLeftLon, TopLeftLat, EPSG, 4326)
 
-                            BottomRightLon = CDbl_DE(NZ(Row("xMaxBBox"), 0))
-                            BottomRightLat = CDbl_DE(NZ(Row("yMaxBBox"), 0))
+                            BottomRightLon = BaseClasses.clsGlobalFunctions.CDbl_DE(NZ(Row("xMaxBBox"), 0))
+                            BottomRightLat = BaseClasses.clsGlobalFunctions.CDbl_DE(NZ(Row("yMaxBBox"), 0))
                             BottomRightX = BottomRightLon
                             BottomRightY = BottomRightLat
                             Proj.ProjectPoint(BottomRightLon, BottomRightLat, EPSG, 4326)
@@ -502,12 +502,12 @@ Public Class clsGMapMaps
                             ' hold the min and max latitude, TopLeftX and BottomRightX the min and
                             ' max longitude, and TopLeftLon and TopLeftLat the grid origin from
                             ' OriginX and OriginY.
-                            TopLeftY = CDbl_DE(NZ(Row("MinLatitude"), 0))
-                            BottomRightY = CDbl_DE(NZ(Row("MaxLatitude"), 0))
-                            TopLeftX = CDbl_DE(NZ(Row("MinLongitude"), 0))
-                            BottomRightX = CDbl_DE(NZ(Row("MaxLongitude"), 0))
-                            TopLeftLon = CDbl_DE(NZ(Row("OriginX"), 0))
-                            TopLeftLat = CDbl_DE(NZ(Row("OriginY"), 0))
+                            TopLeftY = BaseClasses.clsGlobalFunctions.CDbl_DE(NZ(Row("MinLatitude"), 0))
+                            BottomRightY = BaseClasses.clsGlobalFunctions.CDbl_DE(NZ(Row("MaxLatitude"), 0))
+                            TopLeftX = BaseClasses.clsGlobalFunctions.CDbl_DE(NZ(Row("MinLongitude"), 0))
+                            BottomRightX = BaseClasses.clsGlobalFunctions.CDbl_DE(NZ(Row("MaxLongitude"), 0))
+                            TopLeftLon = BaseClasses.clsGlobalFunctions.CDbl_DE(NZ(Row("OriginX"), 0))
+                            TopLeftLat = BaseClasses.clsGlobalFunctions.CDbl_DE(NZ(Row("OriginY"), 0))
 
                             TileWidth = 256
                             TileHeight = 256
@@ -518,7 +518,7 @@ Public Class clsGMapMaps
                                 sScaleDenominator = ScaleDenominator.Split("|")
                                 ReDim Scales(sScaleDenominator.Length - 1)
                                 For i As Integer = 0 To sScaleDenominator.Length - 1
-                                    Scales(i) = CDbl_DE(sScaleDenominator(i))
+                                    Scales(i) = BaseClasses.clsGlobalFunctions.CDbl_DE(sScaleDenominator(i))
                                 Next
                             End If
 
@@ -649,19 +649,19 @@ Public Class clsGMapMaps
                         BottomRightX = 0
                         TopLeftLon = 0
                         TopLeftLat = 0
-                        If IsNumber(GetXMLChildValue(Node, "MinLatitude")) = True Then TopLeftY = CDbl_DE(NZ(GetXMLChildValue(Node, "MinLatitude"), 0))
-                        If IsNumber(GetXMLChildValue(Node, "MaxLatitude")) = True Then BottomRightY = CDbl_DE(NZ(GetXMLChildValue(Node, "MaxLatitude"), 0))
-                        If IsNumber(GetXMLChildValue(Node, "MinLongitude")) = True Then TopLeftX = CDbl_DE(NZ(GetXMLChildValue(Node, "MinLongitude"), 0))
-                        If IsNumber(GetXMLChildValue(Node, "MaxLongitude")) = True Then BottomRightX = CDbl_DE(NZ(GetXMLChildValue(Node, "MaxLongitude"), 0))
-                        If IsNumber(GetXMLChildValue(Node, "OriginX")) = True Then TopLeftLon = CDbl_DE(NZ(GetXMLChildValue(Node, "OriginX"), 0))
-                        If IsNumber(GetXMLChildValue(Node, "OriginY")) = True Then TopLeftLat = CDbl_DE(NZ(GetXMLChildValue(Node, "OriginY"), 0))
+                        If IsNumber(GetXMLChildValue(Node, "MinLatitude")) = True Then TopLeftY = BaseClasses.clsGlobalFunctions.CDbl_DE(NZ(GetXMLChildValue(Node, "MinLatitude"), 0))
+                        If IsNumber(GetXMLChildValue(Node, "MaxLatitude")) = True Then BottomRightY = BaseClasses.clsGlobalFunctions.CDbl_DE(NZ(GetXMLChildValue(Node, "MaxLatitude"), 0))
+                        If IsNumber(GetXMLChildValue(Node, "MinLongitude")) = True Then TopLeftX = BaseClasses.clsGlobalFunctions.CDbl_DE(NZ(GetXMLChildValue(Node, "MinLongitude"), 0))
+                        If IsNumber(GetXMLChildValue(Node, "MaxLongitude")) = True Then BottomRightX = BaseClasses.clsGlobalFunctions.CDbl_DE(NZ(GetXMLChildValue(Node, "MaxLongitude"), 0))
+                        If IsNumber(GetXMLChildValue(Node, "OriginX")) = True Then TopLeftLon = BaseClasses.clsGlobalFunctions.CDbl_DE(NZ(GetXMLChildValue(Node, "OriginX"), 0))
+                        If IsNumber(GetXMLChildValue(Node, "OriginY")) = True Then TopLeftLat = BaseClasses.clsGlobalFunctions.CDbl_DE(NZ(GetXMLChildValue(Node, "OriginY"), 0))
 
                         ScaleDenominator = NZ(GetXMLChildValue(Node, "ScaleDenominator"), "").ToString
                         If ScaleDenominator.Trim <> "" Then
                             sScaleDenominator = ScaleDenominator.Split("|")
                             ReDim Scales(sScaleDenominator.Length - 1)
                             For i As Integer = 0 To sScaleDenominator.Length - 1
-                                Scales(i) = CDbl_DE(sScaleDenominator(i))
+                                Scales(i) = BaseClasses.clsGlobalFunctions.CDbl_DE(sScaleDenominator(i))
                             Next
                         End If
 

@@ -1189,7 +1189,7 @@ Public Class clsGeoRefImage
 			Dim size As New GMap.NET.GPoint(p2.X - p1.X, p2.Y - p1.Y)
 			Dim tileArea As GMap.NET.GSize = oProvider.Projection.GetTileMatrixMaxXY(nZoom)
 			bBitmapOk = True
-			bmpDestination = New Bitmap(size.X, size.Y)
+			bmpDestination = New Bitmap(CInt(size.X), CInt(size.Y))
 
 			Using grD As Graphics = Graphics.FromImage(bmpDestination)
 				grD.InterpolationMode = InterpolationMode.HighQualityBicubic

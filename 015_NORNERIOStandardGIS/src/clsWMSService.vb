@@ -195,6 +195,28 @@ Public Class clsWMSService
         End Get
     End Property
 
+    ''' <summary>Gebiet des Dienstes in seinem eigenen Koordinatensystem (SRS), aus dem WGS84-Gebiet umgerechnet.</summary>
+    Public ReadOnly Property ServiceExtent As DotSpatial.Data.Extent
+        Get
+            Dim xy As Double() = {xMinWGS84, yMinWGS84, xMaxWGS84, yMinWGS84, xMaxWGS84, yMaxWGS84, xMinWGS84, yMaxWGS84}
+            Dim oCS As New clsCoordinateSystems
+            If EPSG <> 4326 AndAlso EPSG > 0 Then
+                DotSpatial.Projections.Reproject.ReprojectPoints(xy, New Double(3) {}, oCS.GetProjectionInfo(4326), oCS.GetProjectionInfo(EPSG), 0, 4)
+            End If
+            Return New DotSpatial.Data.Extent(Math.Min(xy(0), xy(6)), Math.Min(xy(1), xy(3)), Math.Max(xy(2), xy(4)), Math.Max(xy(5), xy(7)))
+        End Get
+    End Property
+
+    ''' <summary>Anderer Name des Infotexts.</summary>
+    Public Property Info As String
+        Get
+            Return InfoText
+        End Get
+        Set(value As String)
+            InfoText = value
+        End Set
+    End Property
+
     ''' <summary>Massstabszahl des aktuellen Bildes (0,28 mm je Pixel, wie WMS 1.3 rechnet).</summary>
     Public ReadOnly Property ScaleHint_Image As Double
         Get

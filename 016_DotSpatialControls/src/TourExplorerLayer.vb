@@ -534,7 +534,7 @@ Imports NORNERIO.Standard.RessourcenFiles
     End Function
 
 
-    Public Sub DrawRegions(args As MapArgs, regions As List(Of Extent), selected As Boolean)
+    Public Sub DrawRegions(args As MapArgs, regions As List(Of Extent), selected As Boolean) Implements IMapLayer.DrawRegions
         Dim biWidth As Integer = 0
         Dim biHeight As Integer = 0
         Dim SelInfo As clsTourExplorer.SelectionInfo = 0

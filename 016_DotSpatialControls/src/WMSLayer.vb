@@ -412,7 +412,7 @@ Public Class WMSLayer
 
         End Set
     End Property
-    Public Property SelectionEnabled As Boolean
+    Public Property SelectionEnabled As Boolean Implements IMapLayer.SelectionEnabled
         Get
             Return False
         End Get
@@ -480,7 +480,7 @@ Public Class WMSLayer
             'Do nothing, not allowed
         End Set
     End Property
-    Public Property LegendTextReadOnly As Boolean
+    Public Property LegendTextReadOnly As Boolean Implements IMapLayer.LegendTextReadOnly
         Get
             Return True
         End Get

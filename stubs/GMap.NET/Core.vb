@@ -161,11 +161,10 @@ Namespace GMap.NET
 
     ''' <summary>Cache settings shared by all map controls.</summary>
     Public Class GMaps
-        Private Shared ReadOnly _instance As New GMaps()
 
         Public Shared ReadOnly Property Instance As GMaps
             Get
-                Return _instance
+                Return Singleton(Of GMaps).Instance
             End Get
         End Property
 
@@ -179,14 +178,16 @@ Namespace GMap.NET
         Public Property OptimizeMapDb As Boolean
 
         ''' <summary>The cached tile image, or Nothing when no cache has it (this stand-in never downloads).</summary>
-        Public Function GetImageFrom(provider As MapProviders.GMapProvider, pos As GPoint, zoom As Integer, ByRef result As Exception) As Image
+        Public Function GetImageFrom(provider As MapProviders.GMapProvider, pos As GPoint, zoom As Integer, ByRef result As Exception) As PureImage
             result = Nothing
             If PrimaryCache Is Nothing OrElse Mode = AccessMode.ServerOnly Then Return Nothing
             Dim data = PrimaryCache.GetImageFromCache(provider.DbId, pos, zoom)
             If data Is Nothing Then Return Nothing
+            Dim img As New WindowsForms.GMapImage With {.Data = New Global.System.IO.MemoryStream(data)}
             Using ms As New Global.System.IO.MemoryStream(data)
-                Return New Bitmap(Image.FromStream(ms))
+                img.Img = New Bitmap(Image.FromStream(ms))
             End Using
+            Return img
         End Function
     End Class
 End Namespace

@@ -223,6 +223,11 @@ Namespace GMap.NET.MapProviders
             Me.UrlFormat = urlFormat
         End Sub
 
+        ''' <summary>The key given as GUID text.</summary>
+        Public Sub New(id As String, name As String)
+            Me.New(New Guid(id), name)
+        End Sub
+
         Public Overrides ReadOnly Property Id As Guid
             Get
                 Return _id
@@ -242,6 +247,10 @@ Namespace GMap.NET.MapProviders
         Public Property MapTilesFile As String = ""
         Public Sub New(id As Guid, name As String)
             MyBase.New(id, name)
+        End Sub
+        ''' <summary>The key given as GUID text.</summary>
+        Public Sub New(id As String, name As String)
+            MyBase.New(New Guid(id), name)
         End Sub
     End Class
 

@@ -151,11 +151,14 @@ Namespace GMap.NET.WindowsForms
         End Sub
     End Class
 
+    ''' <summary>A tile image: the encoded bytes (Data) and the decoded picture (Img).</summary>
     Public Class GMapImage
-        Inherits GMapMarker
+        Inherits PureImage
         Public Property Img As Image
-        Public Sub New(pos As PointLatLng)
-            MyBase.New(pos)
+        Public Overrides Sub Dispose()
+            If Img IsNot Nothing Then Img.Dispose()
+            Img = Nothing
+            MyBase.Dispose()
         End Sub
     End Class
 

@@ -21,6 +21,7 @@ Namespace ComponentFactory.Krypton.Toolkit
         HeaderPrimary = 27
         FormMain = 28
         GridBackgroundSparkle = 29
+        GridListCustom3 = 30
     End Enum
 
     Public Enum PaletteState

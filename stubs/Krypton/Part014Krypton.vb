@@ -65,3 +65,98 @@ Namespace ComponentFactory.Krypton.Toolkit
     End Enum
 
 End Namespace
+
+Namespace ComponentFactory.Krypton.Toolkit
+
+    ''' <summary>A button on a KryptonHeaderGroup's header; works like ButtonSpecAny.</summary>
+    Public Class ButtonSpecHeaderGroup
+        Inherits ButtonSpecAny
+    End Class
+
+    ''' <summary>Header buttons: each ButtonSpec becomes a small button on the right of the primary header and performs the spec's Click.</summary>
+    Partial Public Class KryptonHeaderGroup
+        Public ReadOnly Property ButtonSpecs As New ButtonSpecCollection
+        Public Property AllowButtonSpecToolTips As Boolean
+        Private ReadOnly _SpecTips As New ToolTip
+        Private _SpecsShown As Boolean
+
+        Protected Overrides Sub OnCreateControl()
+            MyBase.OnCreateControl()
+            If _SpecsShown Then Return
+            _SpecsShown = True
+            For Each oSpec As ButtonSpecAny In ButtonSpecs
+                Dim oSpecRef As ButtonSpecAny = oSpec
+                Dim oButton As New Button With {.Dock = DockStyle.Right, .Width = 24, .FlatStyle = FlatStyle.Flat, .Image = oSpec.Image, .Text = If(oSpec.Image Is Nothing, oSpec.Text, ""), .Visible = oSpec.Visible, .Enabled = oSpec.Enabled <> ButtonEnabled.False}
+                oButton.FlatAppearance.BorderSize = 0
+                If AllowButtonSpecToolTips Then _SpecTips.SetToolTip(oButton, oSpec.ToolTipBody)
+                AddHandler oButton.Click, Sub() If oSpecRef.Enabled <> ButtonEnabled.False Then oSpecRef.PerformClick()
+                _HeaderPrimary.Controls.Add(oButton)
+            Next
+        End Sub
+    End Class
+
+End Namespace
+
+Namespace ComponentFactory.Krypton.Toolkit
+
+    Partial Public Class KryptonHeaderGroup
+        Implements System.ComponentModel.ISupportInitialize
+
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+            SuspendLayout()
+        End Sub
+
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+            ResumeLayout(True)
+        End Sub
+    End Class
+
+    ''' <summary>A GroupBox whose caption is Text; the content goes into Panel.</summary>
+    Public Class KryptonGroupBox
+        Inherits GroupBox
+        Implements System.ComponentModel.ISupportInitialize
+        Public ReadOnly Property Panel As New KryptonPanel With {.Dock = DockStyle.Fill}
+        Public Property GroupBackStyle As PaletteBackStyle = PaletteBackStyle.ControlClient
+
+        Public Sub New()
+            Controls.Add(Panel)
+        End Sub
+
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+            SuspendLayout()
+        End Sub
+
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+            ResumeLayout(True)
+        End Sub
+    End Class
+
+End Namespace
+
+Namespace ComponentFactory.Krypton.Toolkit
+
+    Partial Public Class KryptonSplitterPanel
+        Implements System.ComponentModel.ISupportInitialize
+
+        Private Sub BeginInitPanel() Implements System.ComponentModel.ISupportInitialize.BeginInit
+            _Panel.SuspendLayout()
+        End Sub
+
+        Private Sub EndInitPanel() Implements System.ComponentModel.ISupportInitialize.EndInit
+            _Panel.ResumeLayout(True)
+        End Sub
+    End Class
+
+    Partial Public Class KryptonSplitContainer
+        Implements System.ComponentModel.ISupportInitialize
+
+        Private Sub BeginInitSplit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+            SuspendLayout()
+        End Sub
+
+        Private Sub EndInitSplit() Implements System.ComponentModel.ISupportInitialize.EndInit
+            ResumeLayout(True)
+        End Sub
+    End Class
+
+End Namespace

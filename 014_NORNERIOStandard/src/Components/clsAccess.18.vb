@@ -487,7 +487,7 @@ Partial Public Class clsAccess
         End If
     End Function
 
-    Public Sub CloseConnection(ByVal Connection As Object, ByVal bDispose As Boolean)
+    Public Sub CloseConnection(ByVal Connection As Object, Optional ByVal bDispose As Boolean = False)
         If Connection Is Nothing Then
             Exit Sub
         ElseIf TypeOf Connection Is OleDbConnection Then

@@ -55,7 +55,7 @@ Partial Public Class clsDataBaseLicense
     ''' <summary>
     ''' Setzt die Verbindung zu einer Datenbank über eine Verbindungszeichenfolge
     ''' </summary>
-    Public Function SetConnectionFromConnectionString(ByVal sConnectionString As String, ByVal StoreInRegistry As Boolean) As Boolean
+    Public Function SetConnectionFromConnectionString(ByVal sConnectionString As String, Optional ByVal StoreInRegistry As Boolean = False) As Boolean
         Dim cmdString As String = ""
         Dim startInfo As ProcessStartInfo
         Dim process As Process
