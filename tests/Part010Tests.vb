@@ -502,4 +502,82 @@ Public Class Part010Tests
         End Try
     End Sub
 
+    ' Job: a GridEx bound to a DataTable shows its rows; focusing the second row returns that
+    ' row's value through AktuelleZeile and Wert.
+    <Fact>
+    Public Sub GridEx_BoundTable_ShowsRowsAndFocusedValue()
+        Dim dt As New DataTable
+        dt.Columns.Add("ID", GetType(Integer))
+        dt.Columns.Add("Name", GetType(String))
+        dt.Rows.Add(1, "Amsel")
+        dt.Rows.Add(2, "Buchfink")
+        dt.Rows.Add(3, "Drossel")
+        Dim grid As New DevEx.GridEx With {.Size = New System.Drawing.Size(400, 300)}
+        Using f = Auf(grid)
+            Dim log As String = ""
+            AddHandler grid.AddTraceLog, Sub(t) log &= t
+            Assert.True(grid.SetDataSource(dt, False, False), log)
+            Application.DoEvents()
+            Assert.Equal(3, grid.AnzahlZeilen)
+            grid.AktuelleZeile = 1
+            Application.DoEvents()
+            Assert.Equal(1, grid.AktuelleZeile)
+            Assert.Equal("Buchfink", grid.Wert(grid.AktuelleZeile, "Name"))
+        End Using
+    End Sub
+
+    ' Job: the filter helpers escape quotes for a literal and wildcards for a LIKE pattern.
+    <Fact>
+    Public Sub ClsFunctions_EscapeFilter_QuotesAndWildcards()
+        Assert.Equal("O''Neil", clsFunctions.EscapeFilterValue("O'Neil"))
+        Assert.Equal("100[%] [*]x[[]1[]]", clsFunctions.EscapeFilterPattern("100% *x[1]"))
+        Dim dv As New DataView(New DataTable)
+        dv.Table.Columns.Add("N", GetType(String))
+        dv.Table.Rows.Add("50% Rabatt")
+        dv.Table.Rows.Add("50 Euro")
+        dv.RowFilter = "N LIKE '" & clsFunctions.EscapeFilterPattern("50%") & "*'"
+        Assert.Equal(1, dv.Count)
+    End Sub
+
+    ' Job: the simple filter bar filters its table by the typed text over all text columns;
+    ' a quote and a % in the text are taken literally.
+    <Fact>
+    Public Sub SimpleFilterBar_FilterText_EscapesQuoteAndWildcard()
+        Dim dt As New DataTable
+        dt.Columns.Add("Name", GetType(String))
+        dt.Rows.Add("O'Neil 100%")
+        dt.Rows.Add("O'Neil 1000")
+        dt.Rows.Add("Neil")
+        Dim bar As New DevEx.SimpleFilterBar
+        Using f = Auf(bar)
+            bar.SetDataTable(dt, False)
+            bar.FilterText = "'Neil 100%"
+            Application.DoEvents()
+            Dim bs = bar.BindingSource
+            Assert.NotNull(bs)
+            Assert.Equal(1, bs.Count)
+            Assert.Equal("O'Neil 100%", CType(bs(0), DataRowView)("Name"))
+        End Using
+    End Sub
+
+    ' Job: a GridGroupingEx bound to a DataTable lists its rows; selecting the second row
+    ' returns that row's value through SelectedValues.
+    <Fact>
+    Public Sub GridGroupingEx_BoundTable_SelectsRowValue()
+        Dim dt As New DataTable
+        dt.Columns.Add("ID", GetType(Integer))
+        dt.Columns.Add("Name", GetType(String))
+        dt.Rows.Add(1, "Amsel")
+        dt.Rows.Add(2, "Buchfink")
+        dt.Rows.Add(3, "Drossel")
+        Dim grid As New GridGroupingEx With {.Size = New System.Drawing.Size(400, 300)}
+        Using f = Auf(grid)
+            Assert.True(grid.SetDataSource(dt, False, False))
+            Application.DoEvents()
+            Assert.Equal({"Amsel", "Buchfink", "Drossel"}, grid.FilteredValuesList("Name").ToArray)
+            Assert.True(grid.SelectRow(1))
+            Assert.Equal("Buchfink", grid.SelectedValues("Name"))
+        End Using
+    End Sub
+
 End Class

@@ -41,6 +41,21 @@ Public Class Part014Tests
         Assert.Equal(NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL, acc.DBMS(cn))
     End Sub
 
+    <Fact>
+    Public Sub PassedOverQueryErrorIsKeptAsLastQueryError()
+        Dim acc As New clsAccess
+        Dim cn = Connect()
+        Try
+            Assert.Equal(-1, acc.Execute(cn, "DELETE FROM t014_no_such_table"))
+            Assert.NotNull(acc.LastQueryError)
+            Assert.Contains("t014_no_such_table", acc.LastQueryError.Message)
+            acc.ResetLastQueryError()
+            Assert.Null(acc.LastQueryError)
+        Finally
+            cn.Close()
+        End Try
+    End Sub
+
 End Class
 
 <Collection("Part014")>
@@ -118,6 +133,14 @@ Public Class Part014FormTests
             frm.ProgressPerformStep()
             Assert.Equal(4, frm.ProgressValue)
             frm.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EditUserFormOpensWithItsPictures()
+        Using frm As New NORNERIO.Standard.Components.Forms.frmEditUser
+            Dim btn As Object = frm.Controls.Find("btnSearchUser", True)(0)
+            Assert.NotNull(btn.Image)
         End Using
     End Sub
 

@@ -140,4 +140,32 @@ Public Class Part015Tests
             listener.Stop()
         End Try
     End Sub
+
+    <Fact>
+    Public Sub ShapeFile_WrittenByTest_IsReadAndItsFeaturesListed()
+        Dim dir As String = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "part015_" & Guid.NewGuid.ToString("N"))
+        System.IO.Directory.CreateDirectory(dir)
+        Dim file As String = System.IO.Path.Combine(dir, "orte.shp")
+        Try
+            Dim fs As New DotSpatial.Data.FeatureSet(DotSpatial.Data.FeatureType.Point)
+            fs.DataTable.Columns.Add("Name", GetType(String))
+            Dim gf As New NetTopologySuite.Geometries.GeometryFactory()
+            For Each p In {Tuple.Create("Kiel", 10.13, 54.32), Tuple.Create("O'Brien", 9.99, 53.55), Tuple.Create("Lübeck", 10.69, 53.87)}
+                fs.AddFeature(gf.CreatePoint(New NetTopologySuite.Geometries.Coordinate(p.Item2, p.Item3))).DataRow("Name") = p.Item1
+            Next
+            fs.SaveAs(file, True)
+
+            Dim shp = clsFunctions.OpenShapeFile(file)
+            Assert.NotNull(shp)
+            Assert.Equal(3, shp.Features.Count)
+            Assert.Equal({"Kiel", "O'Brien", "Lübeck"}, shp.Features.Select(Function(f) CStr(f.DataRow("Name")).Trim()).ToArray())
+            ' a quote in the searched value is kept inside the filter literal
+            Dim hits = clsFunctions.GetShapeFileFeatures(file, "Name", "O'Brien")
+            Assert.Single(hits)
+            Assert.Equal(53.55, hits(0).Geometry.Coordinate.Y, 6)
+            Assert.Null(clsFunctions.OpenShapeFile(System.IO.Path.Combine(dir, "fehlt.shp")))
+        Finally
+            System.IO.Directory.Delete(dir, True)
+        End Try
+    End Sub
 End Class

@@ -32,4 +32,29 @@ Public Class Part016Tests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub BruTileLayer_DrawsCachedTileIntoMapImage()
+        Dim cache As New BruTile.Cache.MemoryCache(Of Byte())(10, 20)
+        Using tile As New Bitmap(256, 256)
+            Using g As Graphics = Graphics.FromImage(tile)
+                g.Clear(Color.Red)
+            End Using
+            Using ms As New MemoryStream()
+                tile.Save(ms, Imaging.ImageFormat.Png)
+                cache.Add(New BruTile.TileIndex(0, 0, 0), ms.ToArray())
+            End Using
+        End Using
+        Dim layer As New DotSpatial.Controls.BruTileLayer(BruTile.Predefined.KnownTileSources.Create(), cache, "Test")
+        Assert.Equal("BruTile_Test", layer.Key)
+        Assert.Equal(3857, layer.Projection.AuthorityCode)
+        Dim world = layer.Extent
+        Using map As New Bitmap(256, 256)
+            Using g As Graphics = Graphics.FromImage(map)
+                g.Clear(Color.White)
+                layer.DrawRegions(New DotSpatial.Controls.MapArgs(New Rectangle(0, 0, 256, 256), world, g), New List(Of DotSpatial.Data.Extent) From {world}, False)
+            End Using
+            Assert.Equal(Color.Red.ToArgb(), map.GetPixel(128, 128).ToArgb())
+        End Using
+    End Sub
+
 End Class

@@ -253,7 +253,7 @@ Public Class clsApplication_GeographicItems
 			Else
 
 				fsTemp = DotSpatial.Data.FeatureSet.OpenFile(ShapeFilePath & "GeographicItems.shp")
-				_FeatureSet = clsFunctions.CopyFeatureSet(fsTemp)
+				_FeatureSet = _App.NetObjects.GISFunctions.CopyFeatureSet(fsTemp)
 				fsTemp.Close()
 				fsTemp?.Dispose()
 

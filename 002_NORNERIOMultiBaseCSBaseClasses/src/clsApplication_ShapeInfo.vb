@@ -66,7 +66,7 @@ Public Class clsApplication_ShapeInfo
             If _ShapeFile IsNot Nothing Then _ShapeFile.Dispose()
             _ShapeFile = Nothing
             If System.IO.File.Exists(_App.Optionen.Actions.ShapeInfoFilePath) = False Then Exit Sub
-            _ShapeFile = clsFunctions.OpenShapeFile(_App.Optionen.Actions.ShapeInfoFilePath)
+            _ShapeFile = Standard.GIS.clsFunctions.OpenShapeFile(_App.Optionen.Actions.ShapeInfoFilePath)
             If _ShapeFile Is Nothing Then Exit Sub
             _ShapeFile.UpdateExtent()
             Dim oCS As New clsCoordinateSystem

@@ -438,7 +438,7 @@ Public Class clsArt
         Get
             If SubSystem.Trim = "" Then Return ""
             Select Case _App.Database.DBMS
-                Case Enums.eDBMS.IBMDB2, Enums.eDBMS.eOracle
+                Case Enums.eDBMS.eOracle
                     Return NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Art_SubSystem", "tblArtenIDMapping", "ID_Art=" & _ID_Art & " AND UPPER(SubSystem) LIKE UPPER('" & SubSystem.Replace("'", "''") & "')", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString
                 Case Else
                     Return NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Art_SubSystem", "tblArtenIDMapping", "ID_Art=" & _ID_Art & " AND SubSystem LIKE '" & SubSystem.Replace("'", "''") & "'", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString
@@ -1222,7 +1222,7 @@ Public Class clsArt
         Select Case _App.Database.DBMS
             ' DB2 and Oracle compare case-insensitively through UPPER. Elsewhere LIKE is used as
             ' is, and case handling follows the database.
-            Case Enums.eDBMS.IBMDB2, Enums.eDBMS.eOracle
+            Case Enums.eDBMS.eOracle
                 l_ID = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Art", "tblArtenIDMapping", "ID_SubSystem=" & ID_SubSystem & " AND UPPER(ID_Art_SubSystem) LIKE UPPER('" & ID_Art_SubSystem.Replace("'", "''") & "')", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0)
             Case Else
                 l_ID = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Art", "tblArtenIDMapping", "ID_SubSystem=" & ID_SubSystem & " AND ID_Art_SubSystem LIKE '" & ID_Art_SubSystem.Replace("'", "''") & "'", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0)
@@ -1256,7 +1256,7 @@ Public Class clsArt
         Dim l_ID As Integer
         'Zuordnung holen
         Select Case _App.Database.DBMS
-            Case Enums.eDBMS.IBMDB2, Enums.eDBMS.eOracle
+            Case Enums.eDBMS.eOracle
                 l_ID = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Art", "tblArtenIDMapping", "UPPER(SubSystem) LIKE UPPER('" & SubSystem.Replace("'", "''") & "') AND UPPER(ID_Art_SubSystem) LIKE UPPER('" & ID_Art_SubSystem.Replace("'", "''") & "')", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0)
             Case Else
                 l_ID = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Art", "tblArtenIDMapping", "SubSystem LIKE '" & SubSystem.Replace("'", "''") & "' AND ID_Art_SubSystem LIKE '" & ID_Art_SubSystem.Replace("'", "''") & "'", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0)
@@ -1299,7 +1299,7 @@ Public Class clsArt
         If _App.Database.OLEDBConnection.State = ConnectionState.Closed Then _App.Database.OLEDBConnection.Open()
 
         'Suchen der Art
-        Dim l_eq As Boolean = (_App.Database.DBMS = Enums.eDBMS.IBMDB2 OrElse _App.Database.DBMS = Enums.eDBMS.eOracle)
+        Dim l_eq As Boolean = (_App.Database.DBMS = Enums.eDBMS.eOracle)
 
         ' On DB2 and Oracle both sides are upper-cased, which makes the comparison
         ' case-insensitive. Elsewhere plain = is used and case handling follows the database

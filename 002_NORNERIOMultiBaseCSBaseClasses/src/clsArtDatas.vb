@@ -93,7 +93,7 @@ Public Class clsArtDatas
       End If
     End Get
   End Property
-  Public ReadOnly Property ArtData(ByVal ID_Art As Integer) As clsArtData
+  Default Public ReadOnly Property ArtData(ByVal ID_Art As Integer) As clsArtData
     Get
       If Not Contains(ID_Art) Then AddArtData("tblArten.ID_Art=" & ID_Art)
 

@@ -197,7 +197,7 @@ Partial Public Class clsBeobachter
         .SetData(NZ(DataRow("GUID_BeobachterLizenz").ToString, ""), Me.GUID_Beobachter,
                  Standard.Components.clsGlobalFunctions.DBValueToNullableDate(DataRow("Datum_Start"), True),
                  Standard.Components.clsGlobalFunctions.DBValueToNullableDate(DataRow("Datum_Ende"), True),
-                 CType(NZ(DataRow("ID_Bundesland"), Enums.eBundeslaender.Keine_Auswahl), Enums.eBundeslaender),
+                 CType(NZ(DataRow("ID_Bundesland"), 0), Enums.eBundeslaender),
                  NZ(DataRow("Bemerkung").ToString, ""))
       End With
       ' A repeated licence GUID would make Add throw.

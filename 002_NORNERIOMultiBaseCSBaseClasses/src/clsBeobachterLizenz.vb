@@ -12,7 +12,7 @@ Public Class clsBeobachterLizenz
     Private _GUID_Beobachter As String = ""
     Private _DatumStart As Date? = Nothing
     Private _DatumEnde As Date? = Nothing
-    Private _ID_Bundesland As Enums.eBundeslaender = Enums.eBundeslaender.NotSet
+    Private _ID_Bundesland As Enums.eBundeslaender = Nothing
     Private _Bemerkung As String = ""
     Private _HasChanges As Boolean = False
 
@@ -146,7 +146,7 @@ Public Class clsBeobachterLizenz
         _DatumStart = DBValueToNullableDate(dr("Datum_Start"), True)
         _DatumEnde = DBValueToNullableDate(dr("Datum_Ende"), True)
         ' The integer read from the row, or NotSet for NULL, is stored as the state enum.
-        _ID_Bundesland = NZ(dr("ID_Bundesland"), CInt(Enums.eBundeslaender.NotSet))
+        _ID_Bundesland = NZ(dr("ID_Bundesland"), 0)
         _Bemerkung = RemoveInvalidChars(NZ(dr("Bemerkung"), ""))
 
         dr = Nothing
@@ -157,7 +157,7 @@ Public Class clsBeobachterLizenz
         _GUID_Beobachter = ""
         _DatumStart = Nothing
         _DatumEnde = Nothing
-        _ID_Bundesland = Enums.eBundeslaender.NotSet
+        _ID_Bundesland = Nothing
         _Bemerkung = ""
         _HasChanges = False
     End Sub

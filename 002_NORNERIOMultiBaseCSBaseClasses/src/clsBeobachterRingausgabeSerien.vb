@@ -88,7 +88,7 @@ Public Class clsBeobachterRingausgabeSerien
 
             For Each MinRingnummer As Integer In RingserieObj.MinRingnummern
 
-                MaxRingnummer = RingserieObj.Item(MinRingnummer)
+                MaxRingnummer = RingserieObj.MaxRingnummer(MinRingnummer)
                 Anzahl = MaxRingnummer - MinRingnummer + 1
 
                 row = _DataTable_Abgeschrieben.NewRow
@@ -143,7 +143,7 @@ Public Class clsBeobachterRingausgabeSerien
 
             For Each MinRingnummer As Integer In RingserieObj.MinRingnummern
 
-                MaxRingnummer = RingserieObj.Item(MinRingnummer)
+                MaxRingnummer = RingserieObj.MaxRingnummer(MinRingnummer)
                 ' Both ends are included in the count, e.g. 100 to 104 gives 5.
                 Anzahl = MaxRingnummer - MinRingnummer + 1
 

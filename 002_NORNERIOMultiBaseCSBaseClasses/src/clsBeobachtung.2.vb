@@ -465,21 +465,21 @@ Partial Public Class clsBeobachtung
   Public ReadOnly Property ArtData As clsArtData
     Get
       ' This is not cached and is read from the application-wide species data on each call.
-      Return _App.NetObjects.ArtData.get_ArtData(_ID_Art)
+      Return _App.NetObjects.ArtData.ArtData(_ID_Art)
     End Get
   End Property
 
   Public ReadOnly Property ArtDataNegativnachweis() As clsArtData
     Get
       ' Same lookup as ArtData, keyed by the negative-record species.
-      Return _App.NetObjects.ArtData.get_ArtData(_ID_Art_Negativnachweis)
+      Return _App.NetObjects.ArtData.ArtData(_ID_Art_Negativnachweis)
     End Get
   End Property
 
   Public ReadOnly Property ArtDataNichtKartiert() As clsArtData
     Get
       ' Same lookup as ArtData, keyed by the not-mapped species.
-      Return _App.NetObjects.ArtData.get_ArtData(_ID_Art_NichtKartiert)
+      Return _App.NetObjects.ArtData.ArtData(_ID_Art_NichtKartiert)
     End Get
   End Property
 

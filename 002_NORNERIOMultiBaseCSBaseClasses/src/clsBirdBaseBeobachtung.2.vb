@@ -706,7 +706,7 @@ Partial Public Class clsBirdBaseBeobachtung
 
 #Region "Properties"
 
-    Public Function KoordinatenText(ByVal Notation As clsFunctions.eNotationGeographischeKoordinaten, ByVal CheckRoundSekunde As Boolean) As String
+    Public Function KoordinatenText(ByVal Notation As Standard.GIS.clsFunctions.eNotationGeographischeKoordinaten, ByVal CheckRoundSekunde As Boolean) As String
         Dim CheckRough As Boolean
 
         If CheckRoundSekunde Then

@@ -360,7 +360,7 @@ Partial Public Class clsBirdBaseBeobachtung
             If CheckRoundSekunde = True And ID_Toleranz > 1 Then
                 Rundung = True
             End If
-            Ergebnis = _App.NetObjects.GISFunctions.Dezimalgrad2GradString_Ex(xWGS84, NORNERIO.Standard.GIS.clsFunctions.eNotationGeographischeKoordinaten.Grad_Minuten_Sekunde, False, Rundung).Replace(" ", "").Replace("''", """")
+            Ergebnis = _App.NetObjects.GISFunctions.Dezimalgrad2GradString_Ex(xWGS84, NORNERIO.Standard.GIS.clsFunctions.eNotationGeographischeKoordinaten.Grad_Minute_Sekunde, False, Rundung).Replace(" ", "").Replace("''", """")
             Return Ergebnis
         End Get
     End Property
@@ -373,7 +373,7 @@ Partial Public Class clsBirdBaseBeobachtung
             If CheckRoundSekunde = True And ID_Toleranz > 1 Then
                 Rundung = True
             End If
-            Ergebnis = _App.NetObjects.GISFunctions.Dezimalgrad2GradString_Ex(yWGS84, NORNERIO.Standard.GIS.clsFunctions.eNotationGeographischeKoordinaten.Grad_Minuten_Sekunde, True, Rundung).Replace(" ", "").Replace("''", """")
+            Ergebnis = _App.NetObjects.GISFunctions.Dezimalgrad2GradString_Ex(yWGS84, NORNERIO.Standard.GIS.clsFunctions.eNotationGeographischeKoordinaten.Grad_Minute_Sekunde, True, Rundung).Replace(" ", "").Replace("''", """")
             Return Ergebnis
         End Get
     End Property

@@ -805,7 +805,7 @@ NextItem:
         SB.Append("FROM tblRingnummerAlias ")
         SB.Append("LEFT OUTER JOIN tblUserRefList ON tblRingnummerAlias.ID_AliasTyp=tblUserRefList.ID_URef ")
         SB.Append("LEFT OUTER JOIN tblDaten ON tblRingnummerAlias.GUID_Daten=tblDaten.GUID_Daten ")
-        SB.Append("WHERE ID_AliasTyp IN (" & eAliasTyp.ZusatzringAlias & "," & eAliasTyp.UmberingungAlias & "," & eAliasTyp.AblesbareRingnummerAlias & ") AND ")
+        SB.Append("WHERE ID_AliasTyp IN (" & eAliasTyp.Zusatzring & "," & eAliasTyp.Umberingung & "," & eAliasTyp.Ringablesung_Wiederfund & ") AND ")
         SB.Append(_App.NetObjects.Functions.RingnummerInWhereClauseBirdBase(_Ringnummer, "tblRingnummerAlias") & " ")
         SB.Append("ORDER BY tblDaten.Datum")
 
@@ -821,7 +821,7 @@ NextItem:
             ' A readable-number alias is kept only for the first time its number appears,
             ' including numbers already seen from the other two types earlier in date order.
             Select Case AliasTyp
-                Case eAliasTyp.UmberingungAlias, eAliasTyp.ZusatzringAlias
+                Case eAliasTyp.Umberingung, eAliasTyp.Zusatzring
                     If RingnummerAlias.Contains(Akt) = False Then RingnummerAlias.Add(Akt)
 
                 Case Else
@@ -1306,7 +1306,7 @@ NextItem:
             RingnummerAlias = RingnummerAlias.Trim
 
             Select Case Standard.Components.clsGlobalFunctions.NZ(Row.Item("ID_AliasTyp"), 0)
-                Case eAliasTyp.ZusatzringAlias
+                Case eAliasTyp.Zusatzring
                     ' An additional ring labels only its own row with code 440. Unlike a
                     ' replacement, it does not change the ring carried on to later rows.
                     If RingnummerAlias.Trim <> "" Then
@@ -1317,7 +1317,7 @@ NextItem:
                 ' Example: rows without alias, with replacement "X 2", then without alias show
                 ' the original ring, "X 2" and "X 2". The last row keeps the replacement
                 ' because Ringnummer was overwritten.
-                Case eAliasTyp.UmberingungAlias
+                Case eAliasTyp.Umberingung
                     If RingnummerAlias.Trim <> "" Then
                         Ringnummer = RingnummerAlias
                         Row.Item("RingnummerLeben") = Ringnummer
@@ -1468,12 +1468,12 @@ NextItem:
             ID_AliasTyp = Standard.Components.clsGlobalFunctions.NZ(Row.Item("ID_AliasTyp"), 0)
 
             Select Case ID_AliasTyp
-                Case eAliasTyp.UmberingungAlias
+                Case eAliasTyp.Umberingung
                     If SB.Length > 0 Then SB.Append(", ")
                     SB.Append(Standard.Components.clsGlobalFunctions.NZ(Row.Item("Alias_Ringnummer"), "") & " (" & ReplaceText & ")")
                     listCheck.Add(Row.Item("Alias_Ringnummer"))
 
-                Case eAliasTyp.ZusatzringAlias
+                Case eAliasTyp.Zusatzring
                     If SB.Length > 0 Then SB.Append(", ")
                     SB.Append(Standard.Components.clsGlobalFunctions.NZ(Row.Item("Alias_Ringnummer"), "") & " (" & ZusatzringText & ")")
                     listCheck.Add(Row.Item("Alias_Ringnummer"))
@@ -1488,7 +1488,7 @@ NextItem:
             ID_AliasTyp = Standard.Components.clsGlobalFunctions.NZ(Row.Item("ID_AliasTyp"), 0)
 
             Select Case ID_AliasTyp
-                Case eAliasTyp.AblesbareRingnummerAlias
+                Case eAliasTyp.Ringablesung_Wiederfund
                     If SB.Length > 0 Then SB.Append(", ")
                     SB.Append(Standard.Components.clsGlobalFunctions.NZ(Row.Item("Alias_Ringnummer"), "") & " (" & ReadOnlyText & ")")
                     listCheck.Add(Row.Item("Alias_Ringnummer"))
@@ -1543,7 +1543,7 @@ NextItem:
             ListRingnummer.Add(Standard.Components.clsGlobalFunctions.NZ(Row.Item("Alias_Ringnummer"), ""))
 
             Select Case CType(Standard.Components.clsGlobalFunctions.NZ(Row.Item("ID_AliasTyp"), 0), Integer)
-                Case eAliasTyp.UmberingungAlias
+                Case eAliasTyp.Umberingung
                     ' The date is always written as dd.MM.yyyy, whatever the language.
                     If IsDate(Standard.Components.clsGlobalFunctions.NZ(Row.Item("Datum"), "")) = True Then
                         If SB.Length > 0 Then SB.Append(vbNewLine)
@@ -1553,7 +1553,7 @@ NextItem:
                         SB.Append(TextNeuerRing & ": " & Standard.Components.clsGlobalFunctions.NZ(Row.Item("Alias_Ringnummer"), ""))
                     End If
 
-                Case eAliasTyp.ZusatzringAlias
+                Case eAliasTyp.Zusatzring
                     If IsDate(Standard.Components.clsGlobalFunctions.NZ(Row.Item("Datum"), "")) = True Then
                         If SB.Length > 0 Then SB.Append(vbNewLine)
                         SB.Append(TextZusatzring & ": " & Standard.Components.clsGlobalFunctions.NZ(Row.Item("Alias_Ringnummer"), "") & " (" & TextAngebrachtAm & ": " & CType(Standard.Components.clsGlobalFunctions.NZ(Row.Item("Datum"), ""), Date).ToString("dd.MM.yyyy") & ")")

@@ -606,8 +606,8 @@ Public Class clsBirdBaseFunctions
         Dim decMilliSekunden As Decimal
 
         ' Fractions of a second go into one shared variable and are never used.
-        Call clsFunctions.Dezimalgrad2Grad(dblValue_X, X_Grad, X_Minuten, X_Sekunden, decMilliSekunden)
-        Call clsFunctions.Dezimalgrad2Grad(dblValue_Y, Y_Grad, Y_Minuten, Y_Sekunden, decMilliSekunden)
+        Call Standard.GIS.clsFunctions.Dezimalgrad2Grad(dblValue_X, X_Grad, X_Minuten, X_Sekunden, decMilliSekunden)
+        Call Standard.GIS.clsFunctions.Dezimalgrad2Grad(dblValue_Y, Y_Grad, Y_Minuten, Y_Sekunden, decMilliSekunden)
 
         ' The sign is taken from the degrees and reapplied after rounding, so rounding acts on
         ' the magnitude.
@@ -645,8 +645,8 @@ Public Class clsBirdBaseFunctions
         If X_Neg = True Then X_Grad *= -1
         If Y_Neg = True Then Y_Grad *= -1
 
-        xWGS84 = clsFunctions.Grad2Dezimalgrad(X_Grad, X_Minuten, 0, 0)
-        yWGS84 = clsFunctions.Grad2Dezimalgrad(Y_Grad, Y_Minuten, 0, 0)
+        xWGS84 = Standard.GIS.clsFunctions.Grad2Dezimalgrad(X_Grad, X_Minuten, 0, 0)
+        yWGS84 = Standard.GIS.clsFunctions.Grad2Dezimalgrad(Y_Grad, Y_Minuten, 0, 0)
 
         Return True
     End Function
@@ -1319,7 +1319,7 @@ Public Class clsBirdBaseFunctions
         End Select
     End Function
 
-    Public Function GetKoordinatenText(xWGS84 As Double, yWGS84 As Double, Notation As clsFunctions.eNotationGeographischeKoordinaten, IsRoundSekunde As Boolean) As String
+    Public Function GetKoordinatenText(xWGS84 As Double, yWGS84 As Double, Notation As Standard.GIS.clsFunctions.eNotationGeographischeKoordinaten, IsRoundSekunde As Boolean) As String
         Return _App.NetObjects.Functions.GetKoordinatenText(_App, xWGS84, yWGS84, Notation, IsRoundSekunde)
     End Function
 

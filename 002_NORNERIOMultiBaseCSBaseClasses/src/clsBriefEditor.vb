@@ -513,14 +513,14 @@ Public Class clsBriefEditor
 
             ' Font sizes are read through _App.Version.ReadINIValue with the defaults shown, and
             ' only numeric values are applied.
-            Content = _App.Version.ReadINIValue("AbsenderOrt", "FontSize", "10")
+            Content = _App.Version.INIFile_BirdBase_Brief_GetSetting("AbsenderOrt", "FontSize", "10")
             If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Content) Then
                 Font_OrtDatum.FontSize = Content
             End If
 
             Content = _App.Version.INIFile_BirdBase_Brief_GetSetting_Sprache("Absender", ID_Sprache, "")
             oDoc.Briefkopf.AbsenderText = Content
-            Content = _App.Version.ReadINIValue("Absender", "FontSize", "8")
+            Content = _App.Version.INIFile_BirdBase_Brief_GetSetting("Absender", "FontSize", "8")
             If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Content) Then
                 Font_Absender.FontSize = Content
             End If
@@ -528,24 +528,24 @@ Public Class clsBriefEditor
             Content = _App.Version.INIFile_BirdBase_Brief_GetSetting_Sprache("Grusszeile", ID_Sprache, "")
             Grusszeile = Content
 
-            Content = _App.Version.ReadINIValue("Anschrift", "FontSize", "10")
+            Content = _App.Version.INIFile_BirdBase_Brief_GetSetting("Anschrift", "FontSize", "10")
             If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Content) Then
                 Font_Anschrift.FontSize = Content
             End If
 
-            Content = _App.Version.ReadINIValue("Allgemein", "FontSize", "10")
+            Content = _App.Version.INIFile_BirdBase_Brief_GetSetting("Allgemein", "FontSize", "10")
             If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Content) Then
                 Font.FontSize = Content
             End If
 
             ' Only the value "1" switches HTML printing on; any other value switches it off.
-            Content = _App.Version.ReadINIValue("Allgemein", "UseAllwaysHTMLPrint", "0")
+            Content = _App.Version.INIFile_BirdBase_Brief_GetSetting("Allgemein", "UseAllwaysHTMLPrint", "0")
             oDoc.UseAllwaysHTMLPrint = False
             If Content.Trim = "1" Then
                 oDoc.UseAllwaysHTMLPrint = True
             End If
 
-            Content = _App.Version.ReadINIValue("Betreff", "FontSize", "10")
+            Content = _App.Version.INIFile_BirdBase_Brief_GetSetting("Betreff", "FontSize", "10")
             If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Content) Then
                 Font_Betreff.FontSize = Content
             End If

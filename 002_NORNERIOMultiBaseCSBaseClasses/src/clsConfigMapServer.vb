@@ -100,7 +100,7 @@ Public Class clsConfigMapServer
             'Lizenz aktualisieren
             If Components.clsGlobalFunctions.IsGUID(oLic.GUID_License) = True Then
                 Dim DS As New clsProxyProperties
-                DS.ProxyType = Enums.eProxyType.Generic
+                DS.ProxyType = Enums.eProxyType.eSystemProxy
                 oLic.SetProxyProperties(DS)
 
                 ' The licence data is imported to the server before it is read back, so the

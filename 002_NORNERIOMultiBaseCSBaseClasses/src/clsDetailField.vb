@@ -45,7 +45,7 @@ Public Class clsDetailField
                     Select Case ID_DT
                         Case 1
                             Select Case Application.NetObjects.Access.DBMS(Application.Database.OLEDBConnection)
-                                Case Enums.eDBMS.MsOLEDB
+                                Case Enums.eDBMS.eAccess
                                     ' Only the alias quoting differs: brackets for MsOLEDB,
                                     ' single quotes for MySQL, double quotes for Oracle and
                                     ' SQL Server CE. Any other DBMS leaves sSQL empty and
@@ -60,7 +60,7 @@ Public Class clsDetailField
                             End Select
                         Case 11
                             Select Case Application.NetObjects.Access.DBMS(Application.Database.OLEDBConnection)
-                                Case Enums.eDBMS.MsOLEDB
+                                Case Enums.eDBMS.eAccess
                                     sSQL = "SELECT ID_URef AS [ID],ItemValue AS [Wert] FROM tblUserRefList WHERE ID_UF=" & _ID_UF & " AND Flag_Visible=1 ORDER BY ItemValue"
                                 Case Enums.eDBMS.eMySQL
                                     sSQL = "SELECT ID_URef AS 'ID',ItemValue AS 'Wert' FROM tblUserRefList WHERE ID_UF=" & _ID_UF & " AND Flag_Visible=1 ORDER BY ItemValue"

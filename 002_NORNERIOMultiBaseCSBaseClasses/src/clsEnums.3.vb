@@ -95,6 +95,12 @@ Partial Public Class clsEnums
         Zusatzring = 524
         Umberingung = 525
         Ringablesung_Wiederfund = 526
+        EingetraeneAlias = 527
+        VerweisBeobachter = 528
+        Historienummer = 529
+        Neuberingung = 530
+        LetzteNachverschiebungParallel = 531
+        toFixLaterringnummer = 532
     End Enum
 
     ''' <summary>

@@ -1,4 +1,4 @@
-Option Explicit On
+﻿Option Explicit On
 Option Strict On
 Option Infer Off
 
@@ -815,6 +815,15 @@ Partial Public Class clsEnums
         Naturraumeinheiten = 1658
         Bundesland = 1663
         Bezirk = 1664
+        Landesgrenzen = Land
+        OrtsNetzKennzahl = 1665
+        GeographicItemGroup_Verwaltung = 1666
+        GeographicItemGroup_Politisch = 1667
+        GeographicItemGroup_Verbandsorgane = 1668
+        GeographicItemGroup_Culture = 1669
+        GeographicItemGroup_Physical = 1670
+        GeographicItemGroup_Weg = 1671
+        GeographicItemGroup_Schutzgebiete = 1672
     End Enum
 
     Enum eFFHExportType

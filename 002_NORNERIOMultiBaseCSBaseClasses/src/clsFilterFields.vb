@@ -454,7 +454,7 @@ Private Sub FillFilterFields(ByVal FilterType As eFilterType)
             ' Every other DBMS reads it from tblFilter and also offers the site mark from
             ' tblFilterOrte.
             Select Case _App.Database.DBMS
-                Case eDBMS.eAccess, eDBMS.GeodatabasePGDB
+                Case eDBMS.eAccess
                     _FilterFields.Add(New clsFilterField With {.Application = _App, .FilterType = eFilterType.Beobachtungen_Standard, .FieldName = "tblDaten.Flag_Filter", .Caption = "Filtermarkierung", .DataType = eDataType.eBoolean})
                 Case Else
                     _FilterFields.Add(New clsFilterField With {.Application = _App, .FilterType = eFilterType.Beobachtungen_Standard, .FieldName = "tblFilter.Flag_Filter", .Caption = "Filtermarkierung", .DataType = eDataType.eBoolean})
@@ -664,7 +664,7 @@ Private Sub FillFilterFields(ByVal FilterType As eFilterType)
             ' Access and personal geodatabases get no filter-mark entry for sites. The empty
             ' Case keeps them out of Case Else.
             Select Case _App.Database.DBMS
-                Case eDBMS.eAccess, eDBMS.GeodatabasePGDB
+                Case eDBMS.eAccess
                 Case Else
                     _FilterFields.Add(New clsFilterField With {.Application = _App, .FilterType = eFilterType.Orte_Standard, .FieldName = "tblFilterOrte.Flag_Filter", .Caption = "Filtermarkierung", .DataType = eDataType.eBoolean})
             End Select

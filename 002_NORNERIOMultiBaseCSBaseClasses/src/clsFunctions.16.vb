@@ -28,7 +28,7 @@ Partial Public Class clsFunctions
     Public Function ReplaceImportGUIDs(ByVal oTable As clsTables.eTables, ByRef oRow As DataRow, ByVal GUIDs_Replace As Dictionary(Of String, String), ByVal NoChangedGUIDHerkunft As Boolean) As Boolean
         Select Case oTable
 
-            Case clsTables.eTables.Beobachter
+            Case clsTables.eTables.tblRegionen
                 ' Only GUID_Parent is mapped for this table; blank or whitespace-only text is
                 ' skipped before any lookup.
                 If NZ(oRow("GUID_Parent"), "").ToString.Trim <> "" Then
@@ -41,21 +41,21 @@ Partial Public Class clsFunctions
                     End If
                 End If
 
-            Case clsTables.eTables.Bestand
+            Case clsTables.eTables.tblGeometrieDetails
                 If NZ(oRow("GUID_Ort"), "").ToString.Trim <> "" Then
                     If GUIDs_Replace.ContainsKey(FormatGUID_Std(NZ(oRow("GUID_Ort"), "").ToString.Trim)) Then
                         oRow.Item("GUID_Ort") = GUIDs_Replace.Item(FormatGUID_Std(NZ(oRow("GUID_Ort"), "").ToString.Trim)).Replace("{", "").Replace("}", "")
                     End If
                 End If
 
-            Case clsTables.eTables.Brutvogelatlas_Mader2008_Revier
+            Case clsTables.eTables.tblGeometrieShapeData
                 If NZ(oRow("GUID_Ort"), "").ToString.Trim <> "" Then
                     If GUIDs_Replace.ContainsKey(FormatGUID_Std(NZ(oRow("GUID_Ort"), "").ToString.Trim)) Then
                         oRow.Item("GUID_Ort") = GUIDs_Replace.Item(FormatGUID_Std(NZ(oRow("GUID_Ort"), "").ToString.Trim)).Replace("{", "").Replace("}", "")
                     End If
                 End If
 
-            Case clsTables.eTables.Ereignis
+            Case clsTables.eTables.tblGeometrieTimeLine
                 If NZ(oRow("GUID_Ort"), "").ToString.Trim <> "" Then
                     If GUIDs_Replace.ContainsKey(FormatGUID_Std(NZ(oRow("GUID_Ort"), "").ToString.Trim)) Then
                         oRow.Item("GUID_Ort") = GUIDs_Replace.Item(FormatGUID_Std(NZ(oRow("GUID_Ort"), "").ToString.Trim)).Replace("{", "").Replace("}", "")
@@ -64,7 +64,7 @@ Partial Public Class clsFunctions
 
             ' Each of the three columns is checked and mapped on its own, so one missing
             ' mapping does not stop the others, and their order does not matter.
-            Case clsTables.eTables.TagVerwaltung
+            Case clsTables.eTables.tblBeobachter
                 If NZ(oRow("GUID_VerweisBeobachter"), "").ToString.Trim <> "" Then
                     If GUIDs_Replace.ContainsKey(FormatGUID_Std(NZ(oRow("GUID_VerweisBeobachter"), "").ToString.Trim)) Then
                         oRow.Item("GUID_VerweisBeobachter") = GUIDs_Replace.Item(FormatGUID_Std(NZ(oRow("GUID_VerweisBeobachter"), "").ToString.Trim)).Replace("{", "").Replace("}", "")
@@ -83,14 +83,14 @@ Partial Public Class clsFunctions
                     End If
                 End If
 
-            Case clsTables.eTables.Ringserie
+            Case clsTables.eTables.tblRingausgabe
                 If NZ(oRow("GUID_Beobachter"), "").ToString.Trim <> "" Then
                     If GUIDs_Replace.ContainsKey(FormatGUID_Std(NZ(oRow("GUID_Beobachter"), "").ToString.Trim)) Then
                         oRow.Item("GUID_Beobachter") = GUIDs_Replace.Item(FormatGUID_Std(NZ(oRow("GUID_Beobachter"), "").ToString.Trim)).Replace("{", "").Replace("}", "")
                     End If
                 End If
 
-            Case clsTables.eTables.Ringverwaltung
+            Case clsTables.eTables.tblRinge
                 If NZ(oRow("GUID_Beobachter"), "").ToString.Trim <> "" Then
                     If GUIDs_Replace.ContainsKey(FormatGUID_Std(NZ(oRow("GUID_Beobachter"), "").ToString.Trim)) Then
                         oRow.Item("GUID_Beobachter") = GUIDs_Replace.Item(FormatGUID_Std(NZ(oRow("GUID_Beobachter"), "").ToString.Trim)).Replace("{", "").Replace("}", "")
@@ -111,14 +111,14 @@ Partial Public Class clsFunctions
                     End If
                 End If
 
-            Case clsTables.eTables.Geo_Region
+            Case clsTables.eTables.tblGeometrieRegionMapping
                 If NZ(oRow("GUID_Region"), "").ToString.Trim <> "" Then
                     If GUIDs_Replace.ContainsKey(FormatGUID_Std(NZ(oRow("GUID_Region"), "").ToString.Trim)) Then
                         oRow.Item("GUID_Region") = GUIDs_Replace.Item(FormatGUID_Std(NZ(oRow("GUID_Region"), "").ToString.Trim)).Replace("{", "").Replace("}", "")
                     End If
                 End If
 
-            Case clsTables.eTables.LR_Gruppe
+            Case clsTables.eTables.tblAufnahme
                 If NZ(oRow("GUID_Beobachter"), "").ToString.Trim <> "" Then
                     If GUIDs_Replace.ContainsKey(FormatGUID_Std(NZ(oRow("GUID_Beobachter"), "").ToString.Trim)) Then
                         oRow.Item("GUID_Beobachter") = GUIDs_Replace.Item(FormatGUID_Std(NZ(oRow("GUID_Beobachter"), "").ToString.Trim)).Replace("{", "").Replace("}", "")
@@ -131,7 +131,7 @@ Partial Public Class clsFunctions
                     End If
                 End If
 
-            Case clsTables.eTables.MOSEL_Quadrant
+            Case clsTables.eTables.tblDaten
                 ' When NoChangedGUIDHerkunft is True, GUID_Herkunft keeps its source value
                 ' while the other references of the row are still mapped.
                 If NoChangedGUIDHerkunft = False Then
@@ -184,7 +184,7 @@ Partial Public Class clsFunctions
                     End If
                 End If
 
-            Case clsTables.eTables.Projekte
+            Case clsTables.eTables.tblGeometrie
                 If NZ(oRow("GUID_Betreuer"), "").ToString.Trim <> "" Then
                     If GUIDs_Replace.ContainsKey(FormatGUID_Std(NZ(oRow("GUID_Betreuer"), "").ToString.Trim)) Then
                         oRow.Item("GUID_Betreuer") = GUIDs_Replace.Item(FormatGUID_Std(NZ(oRow("GUID_Betreuer"), "").ToString.Trim)).Replace("{", "").Replace("}", "")
@@ -217,7 +217,7 @@ Partial Public Class clsFunctions
 
 
             ' Only the parent reference is mapped for this table.
-            Case clsTables.eTables.Tags_from_Animals
+            Case clsTables.eTables.tblFiles
                 If NZ(oRow("GUID_Parent"), "").ToString.Trim <> "" Then
                     If GUIDs_Replace.ContainsKey(FormatGUID_Std(NZ(oRow("GUID_Parent"), "").ToString.Trim)) Then
                         oRow.Item("GUID_Parent") = GUIDs_Replace.Item(FormatGUID_Std(NZ(oRow("GUID_Parent"), "").ToString.Trim)).Replace("{", "").Replace("}", "")

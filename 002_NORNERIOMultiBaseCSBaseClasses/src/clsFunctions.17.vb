@@ -29,7 +29,7 @@ Partial Public Class clsFunctions
                 ExcludeFieldsEqual.Add("ID_Atlas".ToLower)
             Case clsTables.eTables.tblSammlung
                 ExcludeFieldsEqual.Add("ID_Sammlung".ToLower)
-            Case clsTables.eTables.tblRegion
+            Case clsTables.eTables.tblRegionen
                 ExcludeFieldsEqual.Add("ID_Region".ToLower)
             Case clsTables.eTables.tblHerkunft
                 ExcludeFieldsEqual.Add("ID_Herkunft".ToLower)
@@ -39,12 +39,12 @@ Partial Public Class clsFunctions
             Case clsTables.eTables.tblMonitoringDaten
                 ExcludeFieldsEqual.Add("ID_MonitoringDaten".ToLower)
 
-            Case clsTables.eTables.tblBewertung
+            Case clsTables.eTables.tblFFHBewertung
                 ExcludeFieldsEqual.Add("ID_Bewertung".ToLower)
-            Case clsTables.eTables.tblBewertungMassnahmen
+            Case clsTables.eTables.tblFFHLRTBewertung
                 ExcludeFieldsEqual.Add("ID_Bewertung".ToLower)
 
-            Case clsTables.eTables.tblOrt
+            Case clsTables.eTables.tblGeometrie
                 ExcludeFieldsEqual.Add("ID_Ort".ToLower)
             Case clsTables.eTables.tblLiteratur
                 ExcludeFieldsEqual.Add("ID_Literatur".ToLower)
@@ -58,7 +58,7 @@ Partial Public Class clsFunctions
                 ExcludeFieldsEqual.Add("Flag_Filter".ToLower)
                 ExcludeFieldsEqual.Add("Flag_DownloadQuery".ToLower)
                 ExcludeFieldsEqual.Add("Anzahl".ToLower)
-            Case clsTables.eTables.tblKontrollbereiche
+            Case clsTables.eTables.tblDatenZusatz
                 ExcludeFieldsEqual.Add("Flag_DataValid".ToLower)
                 ExcludeFieldsEqual.Add("Flag_KorrekturDataValid".ToLower)
                 ExcludeFieldsEqual.Add("Flag_DruckstatusValid".ToLower)

@@ -57,9 +57,9 @@ Partial Public Class clsFunctions
             sInsert.Append("(")
             If PrimaryKeyFieldName.Trim <> "" Then
                 Select Case PrimaryKeyFieldDataType
-                    Case eBasisDataTypes.Guid
+                    Case eBasisDataTypes.System_GUID
                         sInsert.Append(FormatGUID(NZ(oFeature.DataRow.Item(PrimaryKeyFieldName), "").ToString, oDBMS, ",", True) & ", ")
-                    Case eBasisDataTypes.Zahl
+                    Case eBasisDataTypes.System_Double
                         sInsert.Append(NZ(oFeature.DataRow.Item(PrimaryKeyFieldName), 0).ToString & ", ")
                     Case Else
                         sInsert.Append(FormatValue(NZ(oFeature.DataRow.Item(PrimaryKeyFieldName), "").ToString(), True, True, "", eDBMS.eSQLServer, False, False, False) & ", ")
@@ -465,19 +465,19 @@ Partial Public Class clsFunctions
 
             EPSG = Application.Optionen.ViewSettings.EPSG
 
-            If Not Application.Optionen.ViewSettings.EPSG = eKnownEPSGSystems.WGS84 Then
+            If Not Application.Optionen.ViewSettings.EPSG = eKnownEPSGSystems.Geogr_Koordinaten_WGS_84 Then
                 ' An dieser Stelle:  User_EPSG <> WGS84
                 Application.NetObjects.CoordSys.FromEPSG(Application.Optionen.ViewSettings.EPSG)
 
                 If Not Application.NetObjects.CoordSys.IsInBoundsExtendedWGS84(x2, y2) Then
                     ' Dann mal auf die harte Tour
-                    EPSG = eKnownEPSGSystems.WGS84
+                    EPSG = eKnownEPSGSystems.Geogr_Koordinaten_WGS_84
                     WGS84 = " (WGS84)"
                 Else
                     ' An dieser Stelle:  Geometrie liegt in EPSG_AktuellesSystem-Bounds
-                    If Not Application.NetObjects.Projection.ProjectPoint(x2, y2, eKnownEPSGSystems.WGS84, Application.Optionen.ViewSettings.EPSG) Then
+                    If Not Application.NetObjects.Projection.ProjectPoint(x2, y2, eKnownEPSGSystems.Geogr_Koordinaten_WGS_84, Application.Optionen.ViewSettings.EPSG) Then
                         ' Transformation nicht möglich -> in WGS84 anzeigen
-                        EPSG = eKnownEPSGSystems.WGS84
+                        EPSG = eKnownEPSGSystems.Geogr_Koordinaten_WGS_84
                         WGS84 = " (WGS84)"
                     Else
                         ' Änderungen zurückführen

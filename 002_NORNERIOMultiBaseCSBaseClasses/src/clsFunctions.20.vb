@@ -192,7 +192,7 @@ Partial Public Class clsFunctions
      End Select
 
      ' The state check runs only when a state is configured and the alert option is switched on.
-     If App.System.Bundesland <> Standard.Components.clsGlobalFunctions.Bundeslaender.None Then
+     If App.System.Bundesland <> 0 Then
        If App.Optionen.Options.IsAlertBundeslandArten Then
          If Not A.Bundeslaender.Contains(App.System.Bundesland) Then
            ' Several warnings go into one dialog, one per line.

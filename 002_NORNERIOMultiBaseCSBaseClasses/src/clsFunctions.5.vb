@@ -164,7 +164,7 @@ Partial Public Class clsFunctions
 				' that table created before the check. The result is a Boolean returned as
 				' Object, and any DBMS other than SQL Server gives False.
 				If Access.ExistTable(OleDBConnection, "MultiBaseCS_Home", OleDBTransaction, False) = True And Access.ExistTable(OleDBConnection, "MultiBaseCS", OleDBTransaction, False) = False Then
-					sSQL = "CREATE TABLE MultiBaseCS (ID " & Access.GetSQLDataType(eBasisDataTypes.Integer, Access.DBMS(OleDBConnection), "", 255, False, 18, 8) & ")"
+					sSQL = "CREATE TABLE MultiBaseCS (ID " & Access.GetSQLDataType(eBasisDataTypes.System_Integer, Access.DBMS(OleDBConnection), "", 255, False, 18, 8) & ")"
 					Access.Execute(OleDBConnection, sSQL, 0, Nothing, True)
 				End If
 				Return Access.ExistTable(OleDBConnection, "MultiBaseCS_Home", OleDBTransaction, False)
@@ -576,7 +576,7 @@ Partial Public Class clsFunctions
 				' Same side effect as in IsMultiBaseCSHomeDataBase. The marker here is the
 				' MultiBaseCS_BirdBaseBeringer table.
 				If Access.ExistTable(OleDBConnection, "MultiBaseCS_BirdBaseBeringer", OleDBTransaction, False) = True And Access.ExistTable(OleDBConnection, "MultiBaseCS", OleDBTransaction, False) = False Then
-					sSQL = "CREATE TABLE MultiBaseCS (ID " & Access.GetSQLDataType(eBasisDataTypes.Integer, Access.DBMS(OleDBConnection), "", 255, False, 18, 8) & ")"
+					sSQL = "CREATE TABLE MultiBaseCS (ID " & Access.GetSQLDataType(eBasisDataTypes.System_Integer, Access.DBMS(OleDBConnection), "", 255, False, 18, 8) & ")"
 					Access.Execute(OleDBConnection, sSQL, 0, Nothing, True)
 				End If
 				Return Access.ExistTable(OleDBConnection, "MultiBaseCS_BirdBaseBeringer", OleDBTransaction, False)

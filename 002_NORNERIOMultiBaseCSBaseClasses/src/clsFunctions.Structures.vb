@@ -55,4 +55,19 @@ Partial Public Class clsFunctions
         Public ErrorMessage As String
     End Structure
 
+    ''' <summary>A region by GUID, name and type, as listed along its parent chain (GetAllParentsRegionenListData).</summary>
+    Public Structure udtRegionsdatenSimple
+        Public GUID_Region As String
+        Public Region As String
+        Public ID_Regiontyp As clsEnums.eRegionTyp
+    End Structure
+
+    ''' <summary>One row of tblGeometrieRegionMapping (GetRegionMappingDatenFromGUID_Ort).</summary>
+    Public Structure udtRegionMappingDaten
+        Public GUID_GeometrieRegionMapping As String
+        Public GUID_Ort As String
+        Public GUID_Region As String
+        Public Datum_Start As Date?
+    End Structure
+
 End Class

@@ -310,10 +310,10 @@ Partial Public Class clsFunctions
                 str.Append(PrimaryKeyFieldName & " " & Application.NetObjects.Access.GetSQLDataType(PrimaryKeyFieldDataType, DBMS) & ", ")
             End If
 
-            str.Append("X " & Application.NetObjects.Access.GetSQLDataType(eBasisDataTypes.Numeric, DBMS) & ", ")
-            str.Append("Y " & Application.NetObjects.Access.GetSQLDataType(eBasisDataTypes.Numeric, DBMS) & ", ")
-            str.Append("sFeature " & Application.NetObjects.Access.GetSQLDataType(eBasisDataTypes.String, DBMS) & ", ")
-            str.Append("EPSG " & Application.NetObjects.Access.GetSQLDataType(eBasisDataTypes.Long, DBMS, , , , 5, 0))
+            str.Append("X " & Application.NetObjects.Access.GetSQLDataType(eBasisDataTypes.System_Double, DBMS) & ", ")
+            str.Append("Y " & Application.NetObjects.Access.GetSQLDataType(eBasisDataTypes.System_Double, DBMS) & ", ")
+            str.Append("sFeature " & Application.NetObjects.Access.GetSQLDataType(eBasisDataTypes.System_String, DBMS) & ", ")
+            str.Append("EPSG " & Application.NetObjects.Access.GetSQLDataType(eBasisDataTypes.System_Integer, DBMS, , , , 5, 0))
 
             If PrimaryKeyFieldName.Trim <> "" Then
                 Select Case DBMS
@@ -389,7 +389,7 @@ Partial Public Class clsFunctions
             str.Append("ALTER TABLE ")
             str.Append(TableName_Full & " ")
             str.Append("ADD X ")
-            str.Append(Application.NetObjects.Access.GetSQLDataType(eBasisDataTypes.Numeric, DBMS) & " ")
+            str.Append(Application.NetObjects.Access.GetSQLDataType(eBasisDataTypes.System_Double, DBMS) & " ")
             Application.NetObjects.Access.Execute(oCnn, str.ToString, Application.Database.CommandTimeOut)
 
             ' The index is created only once the column is confirmed, so a failed ALTER does
@@ -407,7 +407,7 @@ Partial Public Class clsFunctions
             str.Append("ALTER TABLE ")
             str.Append(TableName_Full & " ")
             str.Append("ADD Y ")
-            str.Append(Application.NetObjects.Access.GetSQLDataType(eBasisDataTypes.Numeric, DBMS) & " ")
+            str.Append(Application.NetObjects.Access.GetSQLDataType(eBasisDataTypes.System_Double, DBMS) & " ")
             Application.NetObjects.Access.Execute(oCnn, str.ToString, Application.Database.CommandTimeOut)
 
             If Application.NetObjects.Access.ExistField(oCnn, TableName_Full, "Y") = False Then Return False
@@ -423,7 +423,7 @@ Partial Public Class clsFunctions
             str.Append("ALTER TABLE ")
             str.Append(TableName_Full & " ")
             str.Append("ADD sFeature ")
-            str.Append(Application.NetObjects.Access.GetSQLDataType(eBasisDataTypes.String, DBMS) & " ")
+            str.Append(Application.NetObjects.Access.GetSQLDataType(eBasisDataTypes.System_String, DBMS) & " ")
             Application.NetObjects.Access.Execute(oCnn, str.ToString, Application.Database.CommandTimeOut)
 
             If Application.NetObjects.Access.ExistField(oCnn, TableName_Full, "sFeature") = False Then Return False
@@ -439,7 +439,7 @@ Partial Public Class clsFunctions
             str.Append("ALTER TABLE ")
             str.Append(TableName_Full & " ")
             str.Append("ADD EPSG ")
-            str.Append(Application.NetObjects.Access.GetSQLDataType(eBasisDataTypes.Long, DBMS) & " ")
+            str.Append(Application.NetObjects.Access.GetSQLDataType(eBasisDataTypes.System_Integer, DBMS) & " ")
             Application.NetObjects.Access.Execute(oCnn, str.ToString, Application.Database.CommandTimeOut)
 
             If Application.NetObjects.Access.ExistField(oCnn, TableName_Full, "EPSG") = False Then Return False

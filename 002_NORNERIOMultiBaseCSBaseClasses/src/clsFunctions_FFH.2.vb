@@ -428,7 +428,7 @@ Partial Public Class clsFunctions
 
     If App.Database.OLEDBConnection Is Nothing Then Return False
     If Jahr = 0 Then Return False
-    If Bundesland = Standard.BaseClasses.Enums.eBundeslaender.Unknown Then Return False
+    If Bundesland = 0 Then Return False
     If ID_Art = 0 Then Return False
     If GUID_Ort.Trim = "" Then Return False
 

@@ -67,4 +67,38 @@ Partial Public Class clsGlobalFunctions
         Return True
     End Function
 
+    ''' <summary>An observation is deleted when it stands in tblTrash.</summary>
+    Public Shared Function IsDeleted(GUID_Daten As String, App As clsApplication) As Boolean
+        If GUID_Empty(GUID_Daten) Then Return False
+        Return App.NetObjects.Access.DCount(App.Database.OLEDBConnection, "*", "tblTrash", "GUID_Daten=" & FormatGUID(GUID_Daten, App.Database.OLEDBConnection, ",", True), App.Database.CommandTimeOut, App.Database.OLEDBTransaction) > 0
+    End Function
+
+    ''' <summary>The user's right to edit a place (eEditOrt), checked against the place's owner.</summary>
+    Public Shared Function CanEditOrt(App As clsApplication, GUID_Ort As String, GUID_User As String, ByRef CanEditText As String) As Boolean
+        Return App.User.HasRights(clsEnums.eUserRights.eEditOrt, GUID_User, CanEditText)
+    End Function
+
+    ''' <summary>The user's right to delete a place (eDeleteOrt), checked against the place's owner.</summary>
+    Public Shared Function CanDeleteOrt(App As clsApplication, GUID_Ort As String, GUID_User As String, ByRef CanDeleteText As String) As Boolean
+        Return App.User.HasRights(clsEnums.eUserRights.eDeleteOrt, GUID_User, CanDeleteText)
+    End Function
+
+    ''' <summary>
+    ''' Month and year from text such as "05.2020", "5/2020", "2020-05" or "Mai 2020"; False when no month 1 to 12
+    ''' and four-digit year are found.
+    ''' </summary>
+    Public Shared Function GetMonatJahrFromText(sText As String, ByRef Monat As Integer, ByRef Jahr As Integer) As Boolean
+        Dim Teile = NZ(sText, "").ToString.Trim.Split({"."c, "/"c, "-"c, " "c}, StringSplitOptions.RemoveEmptyEntries)
+        If Teile.Length <> 2 Then Return False
+        If Teile(0).Length = 4 Then Array.Reverse(Teile)
+        Dim m As Integer = 0, j As Integer = 0
+        If Not Integer.TryParse(Teile(0), m) Then
+            m = Array.FindIndex(Globalization.CultureInfo.GetCultureInfo("de-DE").DateTimeFormat.MonthNames, Function(n) n <> "" AndAlso n.StartsWith(Teile(0), StringComparison.OrdinalIgnoreCase)) + 1
+        End If
+        If m < 1 OrElse m > 12 OrElse Teile(1).Length <> 4 OrElse Not Integer.TryParse(Teile(1), j) Then Return False
+        Monat = m
+        Jahr = j
+        Return True
+    End Function
+
 End Class

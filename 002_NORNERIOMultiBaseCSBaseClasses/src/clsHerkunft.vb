@@ -86,7 +86,7 @@ Public Class clsHerkunft
         Get
             ' Runs a new query on every access, so values read before and after changing
             ' references can differ.
-            Return Application.NetObjects.Functions.GetUseStatus(Application, clsTables.eTables.Herkunft, _GUID_Herkunft)
+            Return Application.NetObjects.Functions.GetUseStatus(Application, clsTables.eTables.tblHerkunft, _GUID_Herkunft)
         End Get
     End Property
 

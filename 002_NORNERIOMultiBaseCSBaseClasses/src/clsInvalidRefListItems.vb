@@ -147,22 +147,22 @@ Public Class clsInvalidRefListItems
                 Next
                 If ErrorMsg.Trim = "" Then
                     Select Case Table
-                        Case eTables.tblRef_Artlebensraum
+                        Case eTables.tblHabitat
                             Value = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Habitat, CStr(ID_Item), clsEnums.eSprache.German)
                             TableName = "Habitat"
-                        Case eTables.tblRef_Verhalten
+                        Case eTables.tblVerhalten
                             Value = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Verhalten, CStr(ID_Item), clsEnums.eSprache.German)
                             TableName = "Verhalten"
-                        Case eTables.tblRef_Nachweistyp
+                        Case eTables.tblNachweistyp
                             Value = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Nachweistyp, CStr(ID_Item), clsEnums.eSprache.German)
                             TableName = "Nachweistyp"
-                        Case eTables.tblRef_Reproduktion
+                        Case eTables.tblReproduktion
                             Value = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Reproduktion, CStr(ID_Item), clsEnums.eSprache.German)
                             TableName = "Reproduktion"
-                        Case eTables.tblRef_Einheit
+                        Case eTables.tblEinheiten
                             Value = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Einheit, CStr(ID_Item), clsEnums.eSprache.German)
                             TableName = "Einheit"
-                        Case eTables.tblRef_Alter
+                        Case eTables.tblAlter
                             Value = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Alter, CStr(ID_Item), clsEnums.eSprache.German)
                             TableName = "Alter"
                         ' No field name is set here, so the message below leaves out the field.

@@ -103,7 +103,7 @@ Public Class clsLiteratur
 
     Public ReadOnly Property UseStatus() As clsDataCounter
         Get
-            Return Application.NetObjects.Functions.GetUseStatus(Application, clsTables.eTables.Literatur, _GUID_Literatur)
+            Return Application.NetObjects.Functions.GetUseStatus(Application, clsTables.eTables.tblLiteratur, _GUID_Literatur)
         End Get
     End Property
 

@@ -516,10 +516,10 @@ Partial Public Class clsMapService
                     If tmpBrushText Is Nothing Then Return tmpBitmap
 
                     Select Case tmpMapServiceLayer.IconStyle
-                        Case clsEnums.eMapServicePointStyle.Rechteck
+                        Case clsEnums.eMapServiceIcon.Viereck
                             tmpGraphic.FillRectangle(CType(tmpBrushFill, SolidBrush), 1, 1, tmpSymbolSize, tmpSymbolSize)
                             tmpGraphic.DrawRectangle(New System.Drawing.Pen(CType(tmpBrushText, SolidBrush), tmpSymbolWidth), 1, 1, tmpSymbolSize, tmpSymbolSize)
-                        Case clsEnums.eMapServicePointStyle.Dreiecksecke_oben
+                        Case clsEnums.eMapServiceIcon.Dreieck_Spitze
                             tmpMarkerList.Add(New System.Drawing.Point(1, 1))
                             tmpMarkerList.Add(New System.Drawing.Point(tmpSymbolSize, 1))
                             ' CInt rounds half to even, so IconSize 11 puts the tip at 6 and
@@ -531,7 +531,7 @@ Partial Public Class clsMapService
 
                             tmpGraphic.FillPolygon(CType(tmpBrushFill, SolidBrush), tmpMarkerList.ToArray)
                             tmpGraphic.DrawPolygon(New System.Drawing.Pen(CType(tmpBrushText, SolidBrush), tmpSymbolWidth), tmpMarkerList.ToArray)
-                        Case clsEnums.eMapServicePointStyle.Dreiecksecke_unten
+                        Case clsEnums.eMapServiceIcon.Dreieck_Basis
                             tmpMarkerList.Add(New System.Drawing.Point(1, tmpSymbolSize))
                             tmpMarkerList.Add(New System.Drawing.Point(CInt(tmpSymbolSize / 2), 1))
                             tmpMarkerList.Add(New System.Drawing.Point(tmpSymbolSize, tmpSymbolSize))

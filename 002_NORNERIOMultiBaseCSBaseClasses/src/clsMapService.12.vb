@@ -40,7 +40,7 @@ Partial Public Class clsMapService
         Dim sql As New StringBuilder
         Dim oDataSet As DataSet
         Dim iPntIcon As System.Drawing.Point?
-        Dim fct As New clsFunctions
+        Dim fct As New NORNERIO.Standard.GIS.clsFunctions
         Dim Lon, Lat As Double
         Dim oGeometryPoint As Geometry = Nothing
         Dim oGeometry As Geometry = Nothing

@@ -425,12 +425,12 @@ Partial Public Class clsMapService
                     oPen = New Pen(oEndBrush, intIconBorderWidth)
 
                     Select Case intIconStyle
-                        Case clsEnums.enMapIconStyle.Rectangle
+                        Case clsEnums.eMapServiceIcon.Viereck
                             For Each oPoint As System.Drawing.Point In alstPointIconPixels
                                 oGraphics.FillRectangle(oForeBrush, oPoint.X - CInt(intIconSize / 2), oPoint.Y - CInt(intIconSize / 2), intIconSize, intIconSize)
                                 oGraphics.DrawRectangle(oPen, oPoint.X - CInt(intIconSize / 2), oPoint.Y - CInt(intIconSize / 2), intIconSize, intIconSize)
                             Next
-                        Case clsEnums.enMapIconStyle.Triangle_Top
+                        Case clsEnums.eMapServiceIcon.Dreieck_Spitze
                             For Each oPoint As System.Drawing.Point In alstPointIconPixels
                                 alstPointIconPoints.Clear()
                                 alstPointIconPoints.Add(New System.Drawing.Point(oPoint.X - CInt(intIconSize / 2), oPoint.Y - CInt(intIconSize / 2)))
@@ -440,7 +440,7 @@ Partial Public Class clsMapService
                                 oGraphics.FillPolygon(oForeBrush, alstPointIconPoints.ToArray)
                                 oGraphics.DrawPolygon(oPen, alstPointIconPoints.ToArray)
                             Next
-                        Case clsEnums.enMapIconStyle.Triangle_Bottom
+                        Case clsEnums.eMapServiceIcon.Dreieck_Basis
                             For Each oPoint As System.Drawing.Point In alstPointIconPixels
                                 alstPointIconPoints.Clear()
                                 alstPointIconPoints.Add(New System.Drawing.Point(oPoint.X - CInt(intIconSize / 2), oPoint.Y + CInt(intIconSize / 2)))

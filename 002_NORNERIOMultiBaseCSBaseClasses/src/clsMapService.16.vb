@@ -113,7 +113,7 @@ Partial Public Class clsMapService
             oGeom = Nothing
 
             'Geometrie lesen
-            If NZ(oDR("WKB"), "").ToString().Trim() <> "" Then oGeom = clsFunctions.BinaryToGeometry(CType(oDR("WKB"), Byte()))
+            If NZ(oDR("WKB"), "").ToString().Trim() <> "" Then oGeom = NORNERIO.Standard.GIS.clsFunctions.BinaryToGeometry(CType(oDR("WKB"), Byte()))
 
             'Punkt erstellen, falls keine Geometrie vorhanden
             If oGeom Is Nothing Then

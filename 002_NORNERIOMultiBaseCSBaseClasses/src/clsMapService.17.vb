@@ -22,13 +22,13 @@ Partial Public Class clsMapService
     End Enum
 
     Private Structure udtTextPoints
-        Public oPoint As Point
-        Public oPointIcon As Point?
+        Public oPoint As System.Drawing.Point
+        Public oPointIcon As System.Drawing.Point?
         Public Text As String
     End Structure
 
-    Private Function GetPoints(ByVal oData As clsMapRequestData, ByVal oLayer As clsConfigMapServerLayer) As List(Of Point)
-        Dim _Points As New List(Of Point)
+    Private Function GetPoints(ByVal oData As clsMapRequestData, ByVal oLayer As clsConfigMapServerLayer) As List(Of System.Drawing.Point)
+        Dim _Points As New List(Of System.Drawing.Point)
         Dim _List As New List(Of String)
         Dim _ListPoints As New List(Of String)
 
@@ -82,7 +82,7 @@ Partial Public Class clsMapService
 
             _Proj.ProjectPoint(xWGS84, yWGS84, 4326, oData.EPSG)
 
-            Dim opt As Point? = GetImagePointFromCoords(xWGS84, yWGS84, oData)
+            Dim opt As System.Drawing.Point? = GetImagePointFromCoords(xWGS84, yWGS84, oData)
             If opt IsNot Nothing Then
                 If _ListPoints.Contains(opt.Value.X.ToString & "-" & opt.Value.Y.ToString) Then
                     Continue For
@@ -132,16 +132,16 @@ Partial Public Class clsMapService
 
     End Sub
 
-    Private Function GetImagePointFromCoords(ByVal xWGS84 As Double, ByVal yWGS84 As Double, ByVal oData As clsMapRequestData) As Point
+    Private Function GetImagePointFromCoords(ByVal xWGS84 As Double, ByVal yWGS84 As Double, ByVal oData As clsMapRequestData) As System.Drawing.Point
         Dim xTrans As Double
         Dim yTrans As Double
         Dim xParts As Integer
         Dim yParts As Integer
 
         If Double.IsNaN(xWGS84) Then
-            Return New Point(10000, 10000)
+            Return New System.Drawing.Point(10000, 10000)
         ElseIf Double.IsNaN(yWGS84) Then
-            Return New Point(10000, 10000)
+            Return New System.Drawing.Point(10000, 10000)
         End If
 
         xTrans = xWGS84 - oData.xMinEPSG
@@ -154,7 +154,7 @@ Partial Public Class clsMapService
             yParts = 10000
         End Try
 
-        Return New Point(xParts, yParts)
+        Return New System.Drawing.Point(xParts, yParts)
 
     End Function
 

@@ -60,7 +60,7 @@ Partial Public Class clsMapService
 
         For n As Integer = CurDs.Tables(0).Rows.Count - 1 To 0 Step -1
             objArea = Nothing
-            If NZ(CurDs.Tables(0).Rows(n).Item("WKB"), "").ToString.Trim <> "" Then objArea = BinaryToGeometry(CurDs.Tables(0).Rows(n).Item("WKB"))
+            If NZ(CurDs.Tables(0).Rows(n).Item("WKB"), "").ToString.Trim <> "" Then objArea = NORNERIO.Standard.GIS.clsFunctions.BinaryToGeometry(CurDs.Tables(0).Rows(n).Item("WKB"))
             If objArea Is Nothing Then
                 Dim dblRX = CDbl_DE(NZ((CurDs.Tables(0).Rows(n).Item("xWGS84")), 0))
                 Dim dblRY = CDbl_DE(NZ((CurDs.Tables(0).Rows(n).Item("yWGS84")), 0))
@@ -264,13 +264,13 @@ Partial Public Class clsMapService
             For inNote As Integer = 0 To oXmlFrom(n).ChildNodes.Count - 1
                 Select Case oXmlFrom(n).ChildNodes(inNote).Name.Trim.ToLower
                     Case "ogc:And".ToLower
-                        AddChildNote(oXmlFrom(n).ChildNodes(inNote), clsMapService.eVerkettung.And, oText, XMLManager, dts.Tables(0).Columns, oLayerConfig.ID_LayerType)
+                        AddChildNote(oXmlFrom(n).ChildNodes(inNote), clsMapService.eVerkettung.eAnd, oText, XMLManager, dts.Tables(0).Columns, oLayerConfig.ID_LayerType)
 
                     Case "ogc:Or".ToLower
-                        AddChildNote(oXmlFrom(n).ChildNodes(inNote), clsMapService.eVerkettung.Or, oText, XMLManager, dts.Tables(0).Columns, oLayerConfig.ID_LayerType)
+                        AddChildNote(oXmlFrom(n).ChildNodes(inNote), clsMapService.eVerkettung.eOr, oText, XMLManager, dts.Tables(0).Columns, oLayerConfig.ID_LayerType)
 
                     Case Else
-                        AddChildNote(oXmlFrom(n), clsMapService.eVerkettung.And, oText, XMLManager, dts.Tables(0).Columns, oLayerConfig.ID_LayerType)
+                        AddChildNote(oXmlFrom(n), clsMapService.eVerkettung.eAnd, oText, XMLManager, dts.Tables(0).Columns, oLayerConfig.ID_LayerType)
 
                 End Select
 

@@ -18,7 +18,7 @@ Partial Public Class clsMapService
 
 #Region " MapServer - Funktionen - WFS Feature (WFS - GetFeature)"
 
-	Private Sub AddChildNote(ChildNode As Xml.XmlNode,
+	Private Sub AddChildNote(ChildNode As XmlNode,
 							 nVerkettung As eVerkettung,
 							 ByRef oSB As System.Text.StringBuilder,
 							 oManager As XmlNamespaceManager,
@@ -364,7 +364,7 @@ Partial Public Class clsMapService
 
 			' Geometrie aus der Datenbank auslesen
 			If Not NORNERIO.Standard.Components.clsGlobalFunctions.NZ(dRow.Item("WKB"), "").ToString.Trim = "" Then
-				Geometrie = clsFunctions.BinaryToGeometry(CType(dRow.Item("WKB"), Byte()))
+				Geometrie = NORNERIO.Standard.GIS.clsFunctions.BinaryToGeometry(CType(dRow.Item("WKB"), Byte()))
 			End If
 
 			' Prüfung der Geometrie

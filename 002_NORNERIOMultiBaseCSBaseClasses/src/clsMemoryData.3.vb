@@ -31,7 +31,7 @@ Partial Public Class clsMemoryData
                     Select Case Application.Database.DBMS
                         ' UPPER on both sides makes the match case-insensitive, in line with the
                         ' lower-cased cache key; the other DBMS use LIKE without UPPER.
-                        Case eDBMS.ePostGreSQL, eDBMS.SQLAnywhere11
+                        Case eDBMS.ePostGreSQL
                             ' Flag_Deleted=0 keeps deleted records from ever resolving a name.
                             strGUID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Beobachter", "tblBeobachter", "UPPER(Beobachter) LIKE UPPER(" & FormatValue(Value, True, False, "", Application.Database.DBMS, False, False, False) & ") AND Flag_Deleted=0", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "").ToString
                         Case Else
@@ -50,7 +50,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.Herkunft
                     If Value.Trim = "" Then Return ""
                     Select Case Application.Database.DBMS
-                        Case eDBMS.ePostGreSQL, eDBMS.SQLAnywhere11
+                        Case eDBMS.ePostGreSQL
                             strGUID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Herkunft", "tblHerkunft", "UPPER(Herkunft) LIKE UPPER(" & FormatValue(Value, True, False, "", Application.Database.DBMS, False, False, False) & ") AND Flag_Deleted=0", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "").ToString
                         Case Else
                             strGUID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Herkunft", "tblHerkunft", "Herkunft LIKE " & FormatValue(Value, True, False, "", Application.Database.DBMS, False, False, False) & " AND Flag_Deleted=0", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "").ToString
@@ -64,7 +64,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.Sammlung
                     If Value.Trim = "" Then Return ""
                     Select Case Application.Database.DBMS
-                        Case eDBMS.ePostGreSQL, eDBMS.SQLAnywhere11
+                        Case eDBMS.ePostGreSQL
                             strGUID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Sammlung", "tblSammlung", "UPPER(Sammlung) LIKE UPPER(" & FormatValue(Value, True, False, "", Application.Database.DBMS, False, False, False) & ") AND Flag_Deleted=0", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "").ToString
                         Case Else
                             strGUID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Sammlung", "tblSammlung", "Sammlung LIKE " & FormatValue(Value, True, False, "", Application.Database.DBMS, False, False, False) & " AND Flag_Deleted=0", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "").ToString
@@ -78,7 +78,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.Atlas
                     If Value.Trim = "" Then Return ""
                     Select Case Application.Database.DBMS
-                        Case eDBMS.ePostGreSQL, eDBMS.SQLAnywhere11
+                        Case eDBMS.ePostGreSQL
                             strGUID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Atlas", "tblAtlas", "UPPER(Atlas) LIKE UPPER(" & FormatValue(Value, True, False, "", Application.Database.DBMS, False, False, False) & ") AND Flag_Deleted=0", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "").ToString
                         Case Else
                             strGUID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Atlas", "tblAtlas", "Atlas LIKE " & FormatValue(Value, True, False, "", Application.Database.DBMS, False, False, False) & " AND Flag_Deleted=0", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "").ToString
@@ -94,7 +94,7 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.Ort
                     If Value.Trim = "" Then Return ""
                     Select Case Application.Database.DBMS
-                        Case eDBMS.ePostGreSQL, eDBMS.SQLAnywhere11
+                        Case eDBMS.ePostGreSQL
                             strGUID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Ort", "tblGeometrie", "UPPER(Ortsbezeichnung) LIKE UPPER(" & FormatValue(Value, True, False, "", Application.Database.DBMS, False, False, False) & ") AND Flag_Deleted=0", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "").ToString
                         Case Else
                             strGUID = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Ort", "tblGeometrie", "Ortsbezeichnung LIKE " & FormatValue(Value, True, False, "", Application.Database.DBMS, False, False, False) & " AND Flag_Deleted=0", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "").ToString

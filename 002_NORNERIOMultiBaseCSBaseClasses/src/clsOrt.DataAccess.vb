@@ -331,7 +331,7 @@ Partial Public Class clsOrt
         Get
             ' Queried anew on every access, so store the result when it is needed more than
             ' once.
-            Return Application.NetObjects.Functions.GetUseStatus(Application, NORNERIO.MultiBaseCS.Tables.clsTables.eTables.Geometry, _GUID_Ort)
+            Return Application.NetObjects.Functions.GetUseStatus(Application, NORNERIO.MultiBaseCS.Tables.clsTables.eTables.tblGeometrie, _GUID_Ort)
         End Get
     End Property
 

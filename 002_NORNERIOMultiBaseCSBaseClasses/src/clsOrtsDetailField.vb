@@ -71,7 +71,7 @@ Public Class clsOrtsDetailField
                                             & "WHERE ID_Zusatzinfo=" & _ID_Zusatzinfo & " " _
                                             & "ORDER BY Wert"
 
-                                Case eDBMS.eSQL
+                                Case eDBMS.eSQLServer
                                     strSQL = "SELECT DISTINCT(Wert) AS 'ID',(Wert) AS 'Wert' " _
                                             & "FROM tblGeometrieDetails " _
                                             & "WHERE ID_Zusatzinfo=" & _ID_Zusatzinfo & " " _
@@ -107,7 +107,7 @@ Public Class clsOrtsDetailField
                                             & "ID_Zusatzinfo=" & _ID_Zusatzinfo & " " _
                                             & "ORDER BY Wert"
 
-                                Case eDBMS.eSQL
+                                Case eDBMS.eSQLServer
                                     strSQL = "SELECT ID_Referenz AS 'ID',Wert AS 'Wert' " _
                                             & "FROM tblGeometrieReferenzen " _
                                             & "WHERE Flag_Visible=1 AND " _

@@ -51,7 +51,7 @@ Public Class clsSammlung
     ''' </summary>
     Public ReadOnly Property UseStatus() As clsDataCounter
         Get
-            Return Application.NetObjects.Functions.GetUseStatus(Application, Tables.clsTables.eTables.Sammlung, _GUID_Sammlung)
+            Return Application.NetObjects.Functions.GetUseStatus(Application, Tables.clsTables.eTables.tblSammlung, _GUID_Sammlung)
         End Get
     End Property
 

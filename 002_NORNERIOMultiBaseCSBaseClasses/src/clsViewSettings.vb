@@ -13,13 +13,13 @@ Public Class clsViewSettings
     Private Const cSection As String = "ViewSettings"
     Private _App As clsApplication
     Private _VisualTheme As Integer = 7
-    Private _EPSG As Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems = Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.ETRS89_UTM32
+    Private _EPSG As Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems = Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.UTM_ETRS_89_Zone_32_N
 
     Public Property ListItemFont As eListItemFont = eListItemFont.MicrosoftSansSerif
     Public Property ListItemSize As eListItemSize = eListItemSize.Small
 
     Public Property RasterType As eRasterType = eRasterType.TopPlusOpen
-    Public Property Notation As eNotationGeographischeKoordinaten = eNotationGeographischeKoordinaten.DegreesMinutesSeconds
+    Public Property Notation As eNotationGeographischeKoordinaten = eNotationGeographischeKoordinaten.Grad_Minute_Sekunde
 
     Public Property IsShowOrteUndGebieteIcon As Boolean = True
     Public Property IsShowRLStand As Boolean = True

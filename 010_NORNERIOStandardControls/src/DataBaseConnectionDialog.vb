@@ -210,11 +210,11 @@ Public Class DataBaseConnectionDialog
         Set(ByVal value As DataBaseConnectionProperties)
             ' The setters write the controls whatever mode is active; only the getters return
             ' empty values in compact mode.
+            ServerName = value.ServerName
             InitialCatalog = value.InitialCatalog
             IntegratedSecurity = value.IntegratedSecurity
             Password = value.Password
             SavePassword = value.SavePassword
-            ServerName = value.ServerName
             UserID = value.UserID
             ' SDFFile reads empty while the standard option is checked, so this switches to the
             ' compact option only if it is already selected and its file exists. Values does not

@@ -197,11 +197,11 @@ Public Class DataBaseConnectionDialogStyle
             Return o
         End Get
         Set(value As DataBaseConnectionProperties)
+            ServerName = value.ServerName
             InitialCatalog = value.InitialCatalog
             IntegratedSecurity = value.IntegratedSecurity
             Password = value.Password
             SavePassword = value.SavePassword
-            ServerName = value.ServerName
             UserID = value.UserID
             SDFFile = value.AttachDBFilename
             ' SDFFile is read through its getter, which yields an empty string while the standard

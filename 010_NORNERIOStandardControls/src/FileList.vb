@@ -361,7 +361,7 @@ Public Class FileList
         ' Entries whose path is missing locally get the empty-document icon. Otherwise the icon is
         ' chosen by file extension.
         If Not IO.File.Exists(f.FilePath) Then
-          drv("Img") = akRess.GetArray(RessourcenFiles.eIcons16.DokumentLeer, Imaging.ImageFormat.Png)
+          drv("Img") = akRess.GetArray(RessourcenFiles.eIcons16.NewDocument, Imaging.ImageFormat.Png)
         Else
           drv("Img") = akRess.GetMimeArray(IO.Path.GetExtension(f.FilePath), Imaging.ImageFormat.Png)
         End If
@@ -464,8 +464,8 @@ Public Class FileList
         ' This separator is keyed by CMNU_UPDOWNLOAD_SEPARATOR so that Opening can hide it
         ' together with the upload and download items.
         AddToolStripSeparator(_ContextMenu, CMNU_UPDOWNLOAD_SEPARATOR.ToString)
-        AddToolStripMenuItem(_ContextMenu, CMNU_UPLOAD_FILE.ToString, "Datei auf Webserver hochladen", CMNU_UPLOAD_FILE, akRess.GetImage(RessourcenFiles.eIcons16.CloudUp), "Datei auf Webserver hochladen", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked)
-        AddToolStripMenuItem(_ContextMenu, CMNU_DOWNLOAD_FILE.ToString, "Datei von Webserver herunterladen", CMNU_DOWNLOAD_FILE, akRess.GetImage(RessourcenFiles.eIcons16.CloudDown), "Datei von Webserver herunterladen", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked)
+        AddToolStripMenuItem(_ContextMenu, CMNU_UPLOAD_FILE.ToString, "Datei auf Webserver hochladen", CMNU_UPLOAD_FILE, akRess.GetImage(RessourcenFiles.eIcons16.Upload), "Datei auf Webserver hochladen", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked)
+        AddToolStripMenuItem(_ContextMenu, CMNU_DOWNLOAD_FILE.ToString, "Datei von Webserver herunterladen", CMNU_DOWNLOAD_FILE, akRess.GetImage(RessourcenFiles.eIcons16.Download), "Datei von Webserver herunterladen", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked)
 
         AddToolStripSeparator(_ContextMenu, "")
         ' Unnamed separators have no key, so _ContextMenu_Opening cannot reach them and they are

@@ -382,6 +382,7 @@ Public Class FormFooter
     Private Sub FormFooter_Paint(sender As Object, e As PaintEventArgs) Handles Me.Paint
         Dim myPen As Pen
         myPen = New Pen(New SolidBrush(LineColor), 1)
+        myPen.DashStyle = LineStyle
         ' One pixel separator along the top edge, across the full width.
         e.Graphics.DrawLine(myPen, New Point(0, 0), New Point(Me.Width, 0))
     End Sub

@@ -28,43 +28,6 @@ Partial Public Class GridGroupingEx
 #Region "Member"
 #End Region
 #Region "Properties"
-    Property FilterBarModus As eFilterBarModus
-    Property IsUseInternColumnRemove As Boolean
-    Property IsUseInternColumnSelection As Boolean
-    Property AllowUserResizeRows As Boolean
-    Property AllowUserResizeColumns As Boolean
-    Property AllowUserEditColumnPositions As Boolean
-    Property MaxRowsFilterBar As Integer
-    Property ColumnMinWidth As Integer
-    Property IsSetVisibleColumns As Boolean
-    Property IsSetColumnsPosition As Boolean
-    Property IsSetColumnsWidth As Boolean
-    Property IsSetColumnsCaptions As Boolean
-    Property IsCanEditCell As Boolean
-    Property ListItemSize As eListItemSize
-    Property ColumnCaptions As Dictionary(Of String, String)
-    Property IsUseGridLines As Boolean
-    Property IsUseAlternatingRowColor As Boolean
-    Property IsUseAutoColumnWidths As Boolean
-    Property IsToolTipVisible As Boolean
-    Property AllwaysVisibleColumns As List(Of String)
-    Property ExcludeColumns As List(Of String)
-    Property AlternatingRowColor As Color
-    Property SelectionBackColor As Color
-    Property SelectionTextColor As Color
-    Property TextColor As Color
-    Property HeaderTextColor As Color
-    Property MultiSelect As Boolean
-    Property IsReadOnly As Boolean
-    Property AppTitle As String
-    Property RegistryName As String
-    Property RegistryType As String
-    Property InternContextmenuOnHeaders_ShowColumnSchema As Boolean
-    Property InternContextmenuOnHeaders_ShowEnableFilterBar As Boolean
-    Property InternContextmenuOnHeaders_ShowRemoveColumn As Boolean
-    Property InternContextmenuOnHeaders_ShowRenameColumn As Boolean
-    Property InternContextmenuOnHeaders_ShowColumnSelector As Boolean
-    Property InternContextmenuOnHeaders_Enabled As Boolean
     Public Property TopRowIndex() As Integer
         Get
             Return Me.TableControl.TopRowIndex

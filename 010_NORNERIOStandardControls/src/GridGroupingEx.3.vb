@@ -41,9 +41,9 @@ Partial Public Class GridGroupingEx
                 ' The type name was lower-cased above, so it must be compared in lower case.
                 Select Case TmpCellType
                     Case "system.guid"
-                        TmpList.Append(TmpAddString & FormatGUID_Std(NZ(TmpRecord.Record(FieldName), "").ToString) & TmpAddString)
+                        TmpList.Append(TmpAddString & clsFunctions.FormatGUID_Std(clsFunctions.NZ(TmpRecord.Record(FieldName), "").ToString) & TmpAddString)
                     Case Else
-                        TmpList.Append(TmpAddString & NZ(TmpRecord.Record(FieldName), "").ToString & TmpAddString)
+                        TmpList.Append(TmpAddString & clsFunctions.NZ(TmpRecord.Record(FieldName), "").ToString & TmpAddString)
                 End Select
             Next
             Return TmpList.ToString
@@ -58,7 +58,7 @@ Partial Public Class GridGroupingEx
             ' Only records that pass the current filter are listed, in filtered order. Null
             ' values become empty strings.
             For Each TmpRecord As Record In CType(Me.Table, Table).FilteredRecords
-                TmpList.Add(NZ(TmpRecord(FieldName), "").ToString)
+                TmpList.Add(clsFunctions.NZ(TmpRecord(FieldName), "").ToString)
             Next
             Return TmpList
         End Get
@@ -77,9 +77,9 @@ Partial Public Class GridGroupingEx
                 If TmpList.Length > 0 Then TmpList.Append(Seperator)
                 Select Case TmpCellType
                     Case "system.guid"
-                        TmpList.Append(TmpAddString & FormatGUID_Std(NZ(TmpRecord(FieldName), "").ToString) & TmpAddString)
+                        TmpList.Append(TmpAddString & clsFunctions.FormatGUID_Std(clsFunctions.NZ(TmpRecord(FieldName), "").ToString) & TmpAddString)
                     Case Else
-                        TmpList.Append(TmpAddString & NZ(TmpRecord(FieldName), "").ToString & TmpAddString)
+                        TmpList.Append(TmpAddString & clsFunctions.NZ(TmpRecord(FieldName), "").ToString & TmpAddString)
                 End Select
 
             Next
@@ -328,12 +328,12 @@ Partial Public Class GridGroupingEx
             ' Searches all records, not only the filtered ones, and the first match wins.
             For Each TmpCurrentRecord As Record In CType(Me.Table, Table).Records
                 If TmpTypeIsGuid = True Then
-                    If FormatGUID_Std(NZ(TmpCurrentRecord(ColumnName), "").ToString) = FormatGUID_Std(CellValue) Then
+                    If clsFunctions.FormatGUID_Std(clsFunctions.NZ(TmpCurrentRecord(ColumnName), "").ToString) = clsFunctions.FormatGUID_Std(CellValue) Then
                         TmpRecord = TmpCurrentRecord
                         Exit For
                     End If
                 Else
-                    If NZ(TmpCurrentRecord(ColumnName), "").ToString.Trim.ToLower = CellValue.Trim.ToLower Then
+                    If clsFunctions.NZ(TmpCurrentRecord(ColumnName), "").ToString.Trim.ToLower = CellValue.Trim.ToLower Then
                         TmpRecord = TmpCurrentRecord
                         Exit For
                     End If

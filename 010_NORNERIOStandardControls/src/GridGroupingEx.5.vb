@@ -16,10 +16,6 @@ Imports Syncfusion.Windows.Forms.Tools
 Partial Public Class GridGroupingEx
     Inherits GridGroupingControl
 
-    Private Class clsCellStyle
-        Public BackColor As Color
-        Public TextColor As Color
-    End Class
 
 #Region "Variablen privat"
 
@@ -59,14 +55,6 @@ Partial Public Class GridGroupingEx
 
 
 #Region "Properties,public"
-    ''' <summary>
-    ''' Standard Filterbar
-    ''' </summary>
-    ''' <remarks>Unterscheidung im Datenbankgrid</remarks>
-    Public Enum eFilterBarModus
-        Normal
-        Extended
-    End Enum
     Public Property FilterBarModus As eFilterBarModus = eFilterBarModus.Extended
 
     Public Property IsUseInternColumnRemove As Boolean = False
@@ -229,38 +217,38 @@ Partial Public Class GridGroupingEx
             .ShowItemToolTips = True
 
 
-            AddToolStripMenuItem(_ContextMenuInt, cCMenu_List_FilterBarEnabled.ToString, "Filterzeile anzeigen", cCMenu_List_FilterBarEnabled, Ressources.GetImage(eIcons16.Filter_16), "Filterzeile anzeigen", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked)
+            AddToolStripMenuItem(_ContextMenuInt, cCMenu_List_FilterBarEnabled.ToString, "Filterzeile anzeigen", cCMenu_List_FilterBarEnabled, Ressources.GetImage(eIcons16.Filter), "Filterzeile anzeigen", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked)
             AddToolStripSeparator(_ContextMenuInt, cCMenu_List_FilterBarEnabled_Seperator.ToString, cCMenu_List_FilterBarEnabled_Seperator)
 
             'Filter
-            AddToolStripMenuItem(_ContextMenuInt, cCMenu_List_Items_AddToQuery.ToString, "Auswahlbasierter Filter", cCMenu_List_Items_AddToQuery, Ressources.GetImage(eIcons16.Dokument_Filter_16), "Auswahlbasierter Filter", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked)
-            AddToolStripMenuItem(_ContextMenuInt, cCMenu_List_Items_ClearQuery.ToString, "Spaltenfilter entfernen", cCMenu_List_Items_ClearQuery, Ressources.GetImage(eIcons16.Filter_Delete_16), "Spaltenfilter entfernen", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked)
-            AddToolStripMenuItem(_ContextMenuInt, cCMenu_List_Items_ClearAllQuery.ToString, "Alle Filter entfernen", cCMenu_List_Items_ClearAllQuery, Ressources.GetImage(eIcons16.Filter_Delete_16), "Alle Filter entfernen", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked)
+            AddToolStripMenuItem(_ContextMenuInt, cCMenu_List_Items_AddToQuery.ToString, "Auswahlbasierter Filter", cCMenu_List_Items_AddToQuery, Ressources.GetImage(eIcons16.FilterBySelection), "Auswahlbasierter Filter", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked)
+            AddToolStripMenuItem(_ContextMenuInt, cCMenu_List_Items_ClearQuery.ToString, "Spaltenfilter entfernen", cCMenu_List_Items_ClearQuery, Ressources.GetImage(eIcons16.FilterDelete), "Spaltenfilter entfernen", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked)
+            AddToolStripMenuItem(_ContextMenuInt, cCMenu_List_Items_ClearAllQuery.ToString, "Alle Filter entfernen", cCMenu_List_Items_ClearAllQuery, Ressources.GetImage(eIcons16.FilterDelete), "Alle Filter entfernen", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked)
 
             AddToolStripSeparator(_ContextMenuInt, cCMenu_List_Items_Query_Seperator.ToString, cCMenu_List_Items_Query_Seperator)
 
 
-            AddToolStripMenuItem(_ContextMenuInt, cCMenu_List_Items_Copy.ToString, "Kopieren", cCMenu_List_Items_Copy, Ressources.GetImage(eIcons16.Copy_16), "Kopieren", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked)
+            AddToolStripMenuItem(_ContextMenuInt, cCMenu_List_Items_Copy.ToString, "Kopieren", cCMenu_List_Items_Copy, Ressources.GetImage(eIcons16.Copy), "Kopieren", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked)
 
-            AddToolStripMenuItem(_ContextMenuInt, cCMenu_List_Sort_ASC.ToString, "Aufsteigend sortieren", cCMenu_List_Sort_ASC, Ressources.GetImage(eIcons16.Sort_ABC_Descending_16), "Aufsteigend sortieren", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked)
-            AddToolStripMenuItem(_ContextMenuInt, cCMenu_List_Sort_DESC.ToString, "Absteigend sortieren", cCMenu_List_Sort_DESC, Ressources.GetImage(eIcons16.Sort_ABC_Ascending_16), "Absteigend sortieren", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked)
+            AddToolStripMenuItem(_ContextMenuInt, cCMenu_List_Sort_ASC.ToString, "Aufsteigend sortieren", cCMenu_List_Sort_ASC, Ressources.GetImage(eIcons16.SortDESC), "Aufsteigend sortieren", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked)
+            AddToolStripMenuItem(_ContextMenuInt, cCMenu_List_Sort_DESC.ToString, "Absteigend sortieren", cCMenu_List_Sort_DESC, Ressources.GetImage(eIcons16.SortASC), "Absteigend sortieren", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked)
             AddToolStripSeparator(_ContextMenuInt, cCMenu_List_Sort_Seperator.ToString, cCMenu_List_Sort_Seperator)
 
             AddToolStripMenuItem(_ContextMenuInt, cCMenu_List_RenameColumn.ToString, "Spalte umbenennen", cCMenu_List_RenameColumn, Nothing, "Spalte umbenennen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked)
             AddToolStripMenuItem(_ContextMenuInt, cCMenu_List_RemoveColumn.ToString, "Spalte ausblenden", cCMenu_List_RemoveColumn, Nothing, "Spalte ausblenden", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked)
             AddToolStripSeparator(_ContextMenuInt, cCMenu_List_RemoveColumn_Seperator.ToString, cCMenu_List_RemoveColumn_Seperator)
 
-            AddToolStripMenuItem(_ContextMenuInt, cCMenu_List_ShowColumnSelector.ToString, "Spaltenkonfiguration", cCMenu_List_ShowColumnSelector, Ressources.GetImage(eIcons16.Settings_16), "Spaltenauswahl anpassen", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked)
+            AddToolStripMenuItem(_ContextMenuInt, cCMenu_List_ShowColumnSelector.ToString, "Spaltenkonfiguration", cCMenu_List_ShowColumnSelector, Ressources.GetImage(eIcons16.Table_Column_Edit), "Spaltenauswahl anpassen", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked)
 
-            AddToolStripMenuItem(_ContextMenuInt, cCMenu_List_SetColumnWidths.ToString, "Spaltenbreiten anpassen", cCMenu_List_SetColumnWidths, Ressources.GetImage(eIcons16.WindowsVista_16), "Spaltenbreiten anpassen", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked)
+            AddToolStripMenuItem(_ContextMenuInt, cCMenu_List_SetColumnWidths.ToString, "Spaltenbreiten anpassen", cCMenu_List_SetColumnWidths, Ressources.GetImage(eIcons16.Table_Width), "Spaltenbreiten anpassen", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked)
 
             ' The returned item is the parent for the three schema entries below. They are added
             ' to its DropDownItems, not to the strip.
             Dim SubSplitButton As ToolStripMenuItem = AddToolStripMenuItem(_ContextMenuInt, cCMenu_List_ColumnSchema.ToString, "Benutzerschemas", cCMenu_List_ColumnSchema, Nothing, "Benutzerschemas", ToolStripItemDisplayStyle.Text, Nothing)
 
-            AddToolStripMenuItem(SubSplitButton, cCMenu_List_ColumnSchemaLoad.ToString, "Spaltenkonfiguration laden", cCMenu_List_ColumnSchemaLoad, Ressources.GetImage(eIcons16.Geladen_16), "", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked)
-            AddToolStripMenuItem(SubSplitButton, cCMenu_List_ColumnSchemaSave.ToString, "Spaltenkonfiguration speichern", cCMenu_List_ColumnSchemaSave, Ressources.GetImage(eIcons16.Speichern_16), "", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked)
-            AddToolStripMenuItem(SubSplitButton, cCMenu_List_ColumnSchemaDelete.ToString, "Spaltenkonfiguration löschen", cCMenu_List_ColumnSchemaDelete, Ressources.GetImage(eIcons16.Delete_16), "", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked)
+            AddToolStripMenuItem(SubSplitButton, cCMenu_List_ColumnSchemaLoad.ToString, "Spaltenkonfiguration laden", cCMenu_List_ColumnSchemaLoad, Ressources.GetImage(eIcons16.FileOpen), "", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked)
+            AddToolStripMenuItem(SubSplitButton, cCMenu_List_ColumnSchemaSave.ToString, "Spaltenkonfiguration speichern", cCMenu_List_ColumnSchemaSave, Ressources.GetImage(eIcons16.Save), "", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked)
+            AddToolStripMenuItem(SubSplitButton, cCMenu_List_ColumnSchemaDelete.ToString, "Spaltenkonfiguration löschen", cCMenu_List_ColumnSchemaDelete, Ressources.GetImage(eIcons16.Delete), "", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked)
 
         End With
 

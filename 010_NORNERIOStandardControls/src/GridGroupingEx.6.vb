@@ -249,7 +249,7 @@ Partial Public Class GridGroupingEx
                     If Not Me.TableDescriptor.Columns.Contains(Value) Then Continue For
                     ' Matching is on trimmed, lower-cased text, and a null on either side counts
                     ' as an empty string.
-                    If NZ(DirectCast(Record, Syncfusion.Windows.Forms.Grid.Grouping.GridRecord)(Value), "").ToString.Trim.ToLower = NZ(_CellStyles(I).FieldValue, "").ToString.Trim.ToLower Then
+                    If clsFunctions.NZ(DirectCast(Record, Syncfusion.Windows.Forms.Grid.Grouping.GridRecord)(Value), "").ToString.Trim.ToLower = clsFunctions.NZ(_CellStyles(I).FieldValue, "").ToString.Trim.ToLower Then
                         If _CellStyles(I).FontColor.HasValue Then
                             e.Style.TextColor = _CellStyles(I).FontColor.Value
                         End If
@@ -376,9 +376,9 @@ Partial Public Class GridGroupingEx
                         ' Guid values are stored in the FormatGUID_Std form, and other values
                         ' become an empty string when null.
                         If TableDescriptor.Columns(TableDescriptor.VisibleColumns(ColIndex).Name).FieldDescriptor.FieldPropertyType Is Type.GetType("System.Guid") Then
-                            _LastContextMenuValue = FormatGUID_Std(record(TableDescriptor.VisibleColumns(ColIndex).Name).ToString)
+                            _LastContextMenuValue = clsFunctions.FormatGUID_Std(record(TableDescriptor.VisibleColumns(ColIndex).Name).ToString)
                         Else
-                            _LastContextMenuValue = NZ(record(TableDescriptor.VisibleColumns(ColIndex).Name), "").ToString
+                            _LastContextMenuValue = clsFunctions.NZ(record(TableDescriptor.VisibleColumns(ColIndex).Name), "").ToString
                         End If
                     Else
                         ' A right click outside a record clears the selection, and the value is
@@ -538,7 +538,7 @@ Partial Public Class GridGroupingEx
         _ToolTip.Active = False
         If Not IsToolTipVisible Then Exit Sub
 
-        Value = NZ(TableModel(e.Inner.RowIndex, e.Inner.ColIndex).CellValue, "").ToString
+        Value = clsFunctions.NZ(TableModel(e.Inner.RowIndex, e.Inner.ColIndex).CellValue, "").ToString
 
         ' Empty cells never show a tooltip.
         If Value.Trim = "" Then Exit Sub
@@ -574,7 +574,7 @@ Partial Public Class GridGroupingEx
                 Value = Value.Replace("00:00:00", "").Trim
 
             ElseIf ColType Is Type.GetType("System.Guid") Then
-                Value = FormatGUID_Std(Value)
+                Value = clsFunctions.FormatGUID_Std(Value)
 
             End If
 

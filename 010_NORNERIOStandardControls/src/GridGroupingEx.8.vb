@@ -54,6 +54,12 @@ Partial Public Class GridGroupingEx
         Simple = 1
         DropDown = 2
         Extended = 3
+        FilterByQueries = 4
+        StandardFilters = 5
+        DynamicFilter = 6
+        DefaultFilter = 7
+        Grouping = 8
+        GroupingWithDateFilter = 9
     End Enum
 
     Public Enum eListItemFont As Integer

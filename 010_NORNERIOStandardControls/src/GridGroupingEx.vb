@@ -37,8 +37,6 @@ Partial Public Class GridGroupingEx
     ''' WithEvents lets Handles clauses bind to these fields. Assigning a new instance moves the
     ''' handlers to it, and setting Nothing detaches them.
     ''' </summary>
-    Private WithEvents _ToolTip As ToolTip
-    Private WithEvents _DynamicFilter As GridDynamicFilter
     Private WithEvents _ContextMenuInt As ContextMenuStrip
     Private WithEvents _ContextMenu As ContextMenuStrip
     Private WithEvents _ColSelection As frmColumnSelection

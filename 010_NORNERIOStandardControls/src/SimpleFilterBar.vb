@@ -61,7 +61,7 @@ Public Class SimpleFilterBar
 
 #End Region
 
-    Public Property DBMS As Enums.eDBMS = Enums.eDBMS.unknown
+    Public Property DBMS As Enums.eDBMS = Enums.eDBMS.eUnbekannt
 
     Public Property KeyFieldName As String = ""
 
@@ -377,7 +377,7 @@ Public Class SimpleFilterBar
             xValue = False
         End If
         Select Case DBMS
-            Case Enums.eDBMS.MTS_CompactEdition
+            Case Enums.eDBMS.eSQLServerCompact
                 If xValue Then
                     Return -1
                 Else
@@ -805,7 +805,7 @@ Public Class SimpleFilterBar
                                         ' For OLE_DB and MS_SQL both sides are wrapped in UPPER,
                                         ' so the match ignores case whatever the collation. Other
                                         ' DBMS values use plain LIKE.
-                                        Case Enums.eDBMS.OLE_DB, Enums.eDBMS.MS_SQL
+                                        Case Enums.eDBMS.eAccess, Enums.eDBMS.eSQLServer
                                             ' The mode sets the '%' placement. With Hinten and
                                             ' text "Ma" the result is "UPPER(Name) LIKE
                                             ' UPPER('Ma%')".
@@ -964,7 +964,7 @@ Public Class SimpleFilterBar
                         If Not IsColDate(_DataTable.Columns(sFilterField)) Then
                             If IsUseForDataBase Then
                                 Select Case DBMS
-                                    Case Enums.eDBMS.OLE_DB, Enums.eDBMS.MS_SQL
+                                    Case Enums.eDBMS.eAccess, Enums.eDBMS.eSQLServer
                                         Select Case _WildCardModus
                                             Case eWildCardModus.Keine
                                                 OperandValue = " LIKE UPPER('" & sFilterText & "')"
@@ -1044,7 +1044,7 @@ Public Class SimpleFilterBar
             If s.Trim = "" Or s.Trim.ToLower = System.Guid.Empty.ToString.Trim.ToLower Then
                 If SetNULLValue Then
                     Select Case oDBMS
-                        Case Enums.eDBMS.MTS_CompactEdition
+                        Case Enums.eDBMS.eSQLServerCompact
                             s = "NULL"
                         Case Else
                             s = "NULL"
@@ -1060,7 +1060,7 @@ Public Class SimpleFilterBar
                 s = s.Replace("}", "")
                 s = s.Replace("'", "")
                 Select Case oDBMS
-                    Case Enums.eDBMS.MTS_CompactEdition
+                    Case Enums.eDBMS.eSQLServerCompact
                         s = "{" & s & "}"
                     Case Else
                         s = "'{" & s & "}'"

@@ -26,14 +26,14 @@ Public Class SimpleFilterBarStyle
     Private _Binding As BindingSource = Nothing
 
     '=== Umwandlung eines Date, Byte-, Bool-Feldes, GUID etc. ================================
-    Private _DBMS As BaseClasses.Enums.eDBMS = BaseClasses.Enums.eDBMS.NONE
+    Private _DBMS As BaseClasses.Enums.eDBMS = BaseClasses.Enums.eDBMS.eUnbekannt
     '========================================================================================
 
     Private _InVisibleFields As New List(Of String)
     Private _FieldCaptions As New SortedList(Of String, String)
 
     Private Sub AdjustWidthComboBox_DropDown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboSuchfeld.DropDown
-        AdjustWidthComboBox(sender, e)
+        clsFunctions.AdjustWidthComboBox(sender)
     End Sub
 
     Public Property DBMS() As BaseClasses.Enums.eDBMS
@@ -652,7 +652,7 @@ Public Class SimpleFilterBarStyle
     ''' </summary>
     Private Function FormatBoolean(ByVal Value As String) As Integer
         Select Case Me._DBMS
-            Case BaseClasses.Enums.eDBMS.ACCESS
+            Case BaseClasses.Enums.eDBMS.eAccess
                 '2013.07.08:
                 'Da Access Expression-Ausdrücke mit -1 statt 1 für true benötigt,
                 'habe ich das hier eingeführt. Das passiert in der UI-Schicht,
@@ -663,13 +663,13 @@ Public Class SimpleFilterBarStyle
                 Else
                     Return 0
                 End If
-            Case BaseClasses.Enums.eDBMS.SQLSERVER
+            Case BaseClasses.Enums.eDBMS.eSQLServer
                 If CType(Value, Boolean) = True Then
                     Return 1
                 Else
                     Return 0
                 End If
-            Case BaseClasses.Enums.eDBMS.SQLSERVERCE
+            Case BaseClasses.Enums.eDBMS.eSQLServerCompact
                 If CType(Value, Boolean) = True Then
                     Return 1
                 Else
@@ -714,7 +714,7 @@ Public Class SimpleFilterBarStyle
                 'Native Funktion 5:
                 If SetNULLValue Then
                     Select Case oDBMS
-                        Case BaseClasses.Enums.eDBMS.ACCESS
+                        Case BaseClasses.Enums.eDBMS.eAccess
                             strGUID = "NULL"
                         Case Else
                             strGUID = "NULL"
@@ -734,7 +734,7 @@ Public Class SimpleFilterBarStyle
 
 
                 Select Case oDBMS
-                    Case BaseClasses.Enums.eDBMS.ACCESS
+                    Case BaseClasses.Enums.eDBMS.eAccess
                         strGUID = "{" + strGUID + "}"
                     Case Else
                         strGUID = "'{" + strGUID + "}'"

@@ -2,7 +2,7 @@ Imports ComponentFactory.Krypton.Ribbon
 Imports ComponentFactory.Krypton.Toolkit
 Imports DevExpress.XtraBars
 Imports DevExpress.XtraBars.Ribbon
-Imports GridGroupingEx
+Imports NORNERIO.Standard.Controls.GridGroupingEx
 
 Public Class clsFunctions
 

@@ -102,7 +102,7 @@ Partial Class DialogDataBaseConnection
         DataBaseConnectionProperties3.IntegratedSecurity = True
         DataBaseConnectionProperties3.Password = ""
         DataBaseConnectionProperties3.SavePassword = False
-        DataBaseConnectionProperties3.SDFDatabase = ""
+        DataBaseConnectionProperties3.AttachDBFilename = ""
         DataBaseConnectionProperties3.ServerName = ""
         DataBaseConnectionProperties3.UserID = ""
         Me.dlgDataBaseConnection.Values = DataBaseConnectionProperties3
@@ -127,7 +127,7 @@ Partial Class DialogDataBaseConnection
         DataBaseConnectionProperties4.IntegratedSecurity = True
         DataBaseConnectionProperties4.Password = ""
         DataBaseConnectionProperties4.SavePassword = False
-        DataBaseConnectionProperties4.SDFDatabase = ""
+        DataBaseConnectionProperties4.AttachDBFilename = ""
         DataBaseConnectionProperties4.ServerName = ""
         DataBaseConnectionProperties4.UserID = ""
         Me.DataBaseConnectionDialog1.Values = DataBaseConnectionProperties4

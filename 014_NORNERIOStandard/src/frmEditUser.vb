@@ -65,7 +65,7 @@ Public Class frmEditUser
         lblPassword.Enabled = False
 
         Dim res As New Ressourcen16.clsRessources
-        lst_User.SmallImageList = res.GetImageList(Ressourcen16.eImageListType._16x16_32Bit)
+        lst_User.SmallImageList = res.GetImageList(Ressourcen16.eImageListType.imlIcons)
         ' Single selection lets the selection handler treat SelectedItems(0) as the only chosen
         ' account.
         lst_User.MultiSelect = False
@@ -556,28 +556,28 @@ Public Class frmEditUser
 
                 ' The first non-empty category wins, checked in the order users, groups, domain
                 ' users, domain groups. Collection is 1-based, so users(1) is the first entry.
-                users = .Item(frmUserManagement.eUserType.Users)
+                users = .SelectedUsers(frmUserManagement.eUserType.Users)
                 If users.Count > 0 Then
                     txtAnmeldename.Text = users(1).ToString
                     mWinGroup = False
                     Exit Sub
                 End If
 
-                users = .Item(frmUserManagement.eUserType.Groups)
+                users = .SelectedUsers(frmUserManagement.eUserType.Groups)
                 If users.Count > 0 Then
                     txtAnmeldename.Text = users(1).ToString
                     mWinGroup = True
                     Exit Sub
                 End If
 
-                users = .Item(frmUserManagement.eUserType.DomainUsers)
+                users = .SelectedUsers(frmUserManagement.eUserType.DomainUsers)
                 If users.Count > 0 Then
                     txtAnmeldename.Text = users(1).ToString
                     mWinGroup = False
                     Exit Sub
                 End If
 
-                users = .Item(frmUserManagement.eUserType.DomainGroups)
+                users = .SelectedUsers(frmUserManagement.eUserType.DomainGroups)
                 If users.Count > 0 Then
                     txtAnmeldename.Text = users(1).ToString
                     mWinGroup = True

@@ -354,11 +354,11 @@ Public Class frmUserManagementStyle
         ' An unset type (0) matches no case, so no entries are loaded.
         Select Case mDomaeneType
             Case eDomainType.LocalComputer
-                objAllUsers = oSuserHelper.GetAllLocalUsers(Enums.eWindowsUserType.NotDefined)
+                objAllUsers = oSuserHelper.GetAllLocalUsers(Enums.eWindowsUserType.UsersAndGroups)
             Case eDomainType.WorkgroupComputer
-                objAllUsers = oSuserHelper.GetAllComputerUsers(mDomaene, Enums.eWindowsUserType.NotDefined)
+                objAllUsers = oSuserHelper.GetAllComputerUsers(mDomaene, Enums.eWindowsUserType.UsersAndGroups)
             Case eDomainType.Domain
-                objAllUsers = oSuserHelper.GetAllDomainUsers(mDomaene, Enums.eWindowsUserType.NotDefined)
+                objAllUsers = oSuserHelper.GetAllDomainUsers(mDomaene, Enums.eWindowsUserType.UsersAndGroups)
         End Select
 
         ' VB Collection indexes start at 1.
@@ -395,7 +395,7 @@ Public Class frmUserManagementStyle
                                 ' The Boolean column converts 0 and 1 to False and True.
                                 .Item("Group") = 0
                             Case "GROUP"
-                                .Item("Img") = arrIcon16.GetArray(eIcons.Benutzergruppe, ImageFormat.Png)
+                                .Item("Img") = arrIcon16.GetArray(eIcons.Group, ImageFormat.Png)
                                 .Item("Group") = 1
                         End Select
 

@@ -569,7 +569,7 @@ Partial Public Class GMapViewer
       ' The active provider is identified by its normalized GUID. Only the first matching
       ' provider receives the keys; other providers are left as they are. Keys set while a
       ' different provider is active are therefore not pushed anywhere by this call.
-      Dim guid As String = clsGlobalFunctions.FormatGUID_Std(GMapControl.MapProvider.Id.ToString())
+      Dim guid As String = NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(GMapControl.MapProvider.Id.ToString())
       Dim _IsTrue As Boolean
 
       _IsTrue = (guid = GetGUIDFromEnum(eStandardWebTileMaps.BingHybridMapProvider))

@@ -63,7 +63,7 @@ Partial Public Class GMapViewer
 
 		For Each eBundesland In WMSServices.GetWMSBundeslandSorted
 			oParent = New ToolStripMenuItem
-			oParent.Text = clsGlobalFunctions.GetBundeslandName(eBundesland)
+			oParent.Text = NORNERIO.Standard.Components.clsGlobalFunctions.GetBundeslandName(eBundesland)
 			' The category is reset for each federal state, so equal prefixes under different
 			' states get separate submenus.
 			oMenuItemCategory = Nothing
@@ -182,7 +182,7 @@ Partial Public Class GMapViewer
 						oMenuItemObj.Checked = False
 						' ExcludeGMapMaps must hold GUIDs in the FormatGUID_Std format, because
 						' provider IDs are compared only after that formatting.
-						If ExcludeGMapMaps.Contains(clsGlobalFunctions.FormatGUID_Std(oMapProvider.Id.ToString)) = True Then
+						If ExcludeGMapMaps.Contains(NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(oMapProvider.Id.ToString)) = True Then
 							oMenuItemObj.Visible = False
 						End If
 
@@ -201,7 +201,7 @@ Partial Public Class GMapViewer
 					Dim oMapProviderP As GMapProvider = CType(oMenuItem.Tag, GMapProvider)
 					oMenuItem.Visible = True
 					oMenuItem.Checked = False
-					If ExcludeGMapMaps.Contains(clsGlobalFunctions.FormatGUID_Std(oMapProviderP.Id.ToString)) = True Then
+					If ExcludeGMapMaps.Contains(NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(oMapProviderP.Id.ToString)) = True Then
 						oMenuItem.Visible = False
 					End If
 
@@ -234,7 +234,7 @@ Partial Public Class GMapViewer
 
 		Dim bDoZoomToFullExtent As Boolean = False
 
-		Dim sProviderKey = clsGlobalFunctions.FormatGUID_Std(oMapProvider.Id.ToString)
+		Dim sProviderKey = NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(oMapProvider.Id.ToString)
 
 		' On success this returns an empty string. On failure it returns a German message before
 		' anything is changed, so the provider, the registry entry and the zoom limits stay as
@@ -509,8 +509,8 @@ Partial Public Class GMapViewer
 						' The GUID is filled only when the Tag parses as a GUID, and it is then
 						' normalised. Otherwise it stays empty.
 						If oItem.Tag Is Nothing = False Then
-							If clsGlobalFunctions.IsGUID(oItem.Tag.ToString) = True Then
-								oIdentifyItem.GUID = clsGlobalFunctions.FormatGUID_Std(oItem.Tag.ToString)
+							If NORNERIO.Standard.Components.clsGlobalFunctions.IsGUID(oItem.Tag.ToString) = True Then
+								oIdentifyItem.GUID = NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(oItem.Tag.ToString)
 							End If
 						End If
 						lData.Add(oIdentifyItem)
@@ -547,8 +547,8 @@ Partial Public Class GMapViewer
 						oIdentifyItem.Caption = oItemHole.Name
 						oIdentifyItem.Type = "GMapPolygonHole"
 						If oItemHole.Tag Is Nothing = False Then
-							If clsGlobalFunctions.IsGUID(oItemHole.Tag.ToString) = True Then
-								oIdentifyItem.GUID = clsGlobalFunctions.FormatGUID_Std(oItemHole.Tag.ToString)
+							If NORNERIO.Standard.Components.clsGlobalFunctions.IsGUID(oItemHole.Tag.ToString) = True Then
+								oIdentifyItem.GUID = NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(oItemHole.Tag.ToString)
 							End If
 						End If
 						lData.Add(oIdentifyItem)
@@ -592,8 +592,8 @@ Partial Public Class GMapViewer
 					oIdentifyItem.Caption = oRoute.Name
 					oIdentifyItem.Type = "GMapRoute"
 					If oRoute.Tag Is Nothing = False Then
-						If clsGlobalFunctions.IsGUID(oRoute.Tag.ToString) = True Then
-							oIdentifyItem.GUID = clsGlobalFunctions.FormatGUID_Std(oRoute.Tag.ToString)
+						If NORNERIO.Standard.Components.clsGlobalFunctions.IsGUID(oRoute.Tag.ToString) = True Then
+							oIdentifyItem.GUID = NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(oRoute.Tag.ToString)
 						End If
 					End If
 					lData.Add(oIdentifyItem)
@@ -628,8 +628,8 @@ Partial Public Class GMapViewer
 					oIdentifyItem.Caption = oMarker.ToolTipText
 					oIdentifyItem.Type = "GMapMarker"
 					If oMarker.Tag Is Nothing = False Then
-						If clsGlobalFunctions.IsGUID(oMarker.Tag.ToString) = True Then
-							oIdentifyItem.GUID = clsGlobalFunctions.FormatGUID_Std(oMarker.Tag.ToString)
+						If NORNERIO.Standard.Components.clsGlobalFunctions.IsGUID(oMarker.Tag.ToString) = True Then
+							oIdentifyItem.GUID = NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(oMarker.Tag.ToString)
 						End If
 					End If
 					lData.Add(oIdentifyItem)

@@ -161,7 +161,7 @@ Partial Public Class GMapViewer
     If Me._IsNoCheckWebConnection = True Then
       _HasWebConnection = True
     Else
-      _HasWebConnection = clsGlobalFunctions.CheckWebConnection(Me.Proxy, "https://www.google.de")
+      _HasWebConnection = NORNERIO.Standard.Components.clsGlobalFunctions.CheckWebConnection(Me.Proxy, "https://www.google.de")
     End If
 
     If Me.IsCacheUsed = False Then
@@ -236,7 +236,7 @@ Partial Public Class GMapViewer
 
       ' Excluded Ids are compared in the form returned by FormatGUID_Std. An excluded stored map
       ' falls back to the Germany provider and is saved that way.
-      If Me.ExcludeGMapMaps.Contains(clsGlobalFunctions.FormatGUID_Std(LastMapType)) = True Then
+      If Me.ExcludeGMapMaps.Contains(NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(LastMapType)) = True Then
         Me.Registry.Save34uFormSetting(AppTitle, Me.RegistryName, "GMap_LastMapType", OpenStreetMapGermanyProvider.Instance.Id.ToString)
         LastMapType = OpenStreetMapGermanyProvider.Instance.Id.ToString
       End If
@@ -977,10 +977,10 @@ Partial Public Class GMapViewer
 
 #Region "RasterType"
 
-  Private _RasterType As clsFunctions.eRasterType = clsFunctions.eRasterType.FTypeBWInternalNone
+  Private _RasterType As clsFunctions.eRasterType = clsFunctions.eRasterType.None
 
 #End Region
 
-  Public YandexEnabled As Boolean = False
+  Private _YandexEnabled As Boolean = False
 
 End Class

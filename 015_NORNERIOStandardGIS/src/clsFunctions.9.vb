@@ -35,6 +35,7 @@ Partial Public Class clsFunctions
     End Structure
 
     Public Enum eRasterType As Integer
+        None = 0
         Germany_ETRS_LAEA_1 = 1
         Germany_ETRS_LAEA_10 = 2
         Germany_TK_25 = 4

@@ -514,7 +514,7 @@ Partial Public Class GMapViewer
         Me.cmdDrawPolygonFill.Checked = DrawPolygonFill
 
         ' Button-Show-Raster
-        If Me.RasterType > eRasterType.None Then
+        If Me.RasterType > clsFunctions.eRasterType.None Then
             Me.cmdDrawRaster.Visible = True
             Me.cmdDrawRaster.Checked = IsShowRaster
             If Not RasterFeaturesName.Trim = "" Then

@@ -87,7 +87,7 @@ Public Class clsMapOverlay
     Private _IsVisible As Boolean = True
     Private _IconFundpunkt As eFundpunkte = Nothing
     Private _Icon16 As eIcons16 = Nothing
-    Private _IconSize As eFundpunkteSize = eFundpunkteSize.E10
+    Private _IconSize As eFundpunkteSize = eFundpunkteSize.Size_10
     Private _IconVerlauf As Boolean = True
     Private _IconFile As String = ""
     Private _MustRefresh As Boolean = False
@@ -777,27 +777,27 @@ Public Class clsMapOverlay
                 ' IconSize maps to a square edge in pixels, for example E24 gives 24x24. A value
                 ' not listed here leaves Size at 0, which the Bitmap constructor rejects.
                 Select Case IconSize
-                    Case eFundpunkteSize.E8
+                    Case eFundpunkteSize.Size_8
                         Size = 8
-                    Case eFundpunkteSize.E10
+                    Case eFundpunkteSize.Size_10
                         Size = 10
-                    Case eFundpunkteSize.E12
+                    Case eFundpunkteSize.Size_12
                         Size = 12
-                    Case eFundpunkteSize.E14
+                    Case eFundpunkteSize.Size_14
                         Size = 14
-                    Case eFundpunkteSize.E16
+                    Case eFundpunkteSize.Size_16
                         Size = 16
-                    Case eFundpunkteSize.E18
+                    Case eFundpunkteSize.Size_18
                         Size = 18
-                    Case eFundpunkteSize.E20
+                    Case eFundpunkteSize.Size_20
                         Size = 20
-                    Case eFundpunkteSize.E24
+                    Case eFundpunkteSize.Size_24
                         Size = 24
-                    Case eFundpunkteSize.E28
+                    Case eFundpunkteSize.Size_28
                         Size = 28
-                    Case eFundpunkteSize.E32
+                    Case eFundpunkteSize.Size_32
                         Size = 32
-                    Case eFundpunkteSize.E36
+                    Case eFundpunkteSize.Size_36
                         Size = 36
                 End Select
 
@@ -819,27 +819,27 @@ Public Class clsMapOverlay
                     Try
                         Dim Size As Integer
                         Select Case IconSize
-                            Case eFundpunkteSize.E8
+                            Case eFundpunkteSize.Size_8
                                 Size = 8
-                            Case eFundpunkteSize.E10
+                            Case eFundpunkteSize.Size_10
                                 Size = 10
-                            Case eFundpunkteSize.E12
+                            Case eFundpunkteSize.Size_12
                                 Size = 12
-                            Case eFundpunkteSize.E14
+                            Case eFundpunkteSize.Size_14
                                 Size = 14
-                            Case eFundpunkteSize.E16
+                            Case eFundpunkteSize.Size_16
                                 Size = 16
-                            Case eFundpunkteSize.E18
+                            Case eFundpunkteSize.Size_18
                                 Size = 18
-                            Case eFundpunkteSize.E20
+                            Case eFundpunkteSize.Size_20
                                 Size = 20
-                            Case eFundpunkteSize.E24
+                            Case eFundpunkteSize.Size_24
                                 Size = 24
-                            Case eFundpunkteSize.E28
+                            Case eFundpunkteSize.Size_28
                                 Size = 28
-                            Case eFundpunkteSize.E32
+                            Case eFundpunkteSize.Size_32
                                 Size = 32
-                            Case eFundpunkteSize.E36
+                            Case eFundpunkteSize.Size_36
                                 Size = 36
                         End Select
 
@@ -860,27 +860,27 @@ Public Class clsMapOverlay
                     If Icon > 0 Then
                         Dim Size As Integer
                         Select Case IconSize
-                            Case eFundpunkteSize.E8
+                            Case eFundpunkteSize.Size_8
                                 Size = 8
-                            Case eFundpunkteSize.E10
+                            Case eFundpunkteSize.Size_10
                                 Size = 10
-                            Case eFundpunkteSize.E12
+                            Case eFundpunkteSize.Size_12
                                 Size = 12
-                            Case eFundpunkteSize.E14
+                            Case eFundpunkteSize.Size_14
                                 Size = 14
-                            Case eFundpunkteSize.E16
+                            Case eFundpunkteSize.Size_16
                                 Size = 16
-                            Case eFundpunkteSize.E18
+                            Case eFundpunkteSize.Size_18
                                 Size = 18
-                            Case eFundpunkteSize.E20
+                            Case eFundpunkteSize.Size_20
                                 Size = 20
-                            Case eFundpunkteSize.E24
+                            Case eFundpunkteSize.Size_24
                                 Size = 24
-                            Case eFundpunkteSize.E28
+                            Case eFundpunkteSize.Size_28
                                 Size = 28
-                            Case eFundpunkteSize.E32
+                            Case eFundpunkteSize.Size_32
                                 Size = 32
-                            Case eFundpunkteSize.E36
+                            Case eFundpunkteSize.Size_36
                                 Size = 36
                         End Select
                         Return RessourcenFiles.GetImage(Icon, Size, Size)

@@ -134,7 +134,7 @@ Public Class clsPolygonMap
             Dim bmap As New Bitmap(ImageWidth, ImageHeight)
             Dim g As Graphics = Graphics.FromImage(bmap)
             g.FillRectangle(Brushes.White, 0, 0, bmap.Width - 1, bmap.Height - 1)
-            For Each Data In _Data
+            For Each Data As udtGeometryData In _Data
                 ' Each part of a multi-polygon is drawn as its own polygon.
                 For i As Integer = 0 To Data.Geometry.NumGeometries - 1
                     Dim Points As List(Of System.Drawing.Point) = GetPoints(Data.Geometry.GetGeometryN(i))

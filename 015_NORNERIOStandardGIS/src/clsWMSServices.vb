@@ -70,6 +70,16 @@ Public Class clsWMSServices
                 Select New KeyValuePair(Of String, String)(s.Titel, s.Key)).ToList
     End Function
 
+    ''' <summary>Die Länder, für die Dienste da sind, ohne Wiederholung und nach ihrem Wert sortiert.</summary>
+    Public Function GetWMSBundeslandSorted() As List(Of eBundeslaender)
+        Return (From s In _Services Select s.Bundesland Distinct Order By Bundesland).ToList
+    End Function
+
+    Public Sub ClearWMSServices()
+        _Services.Clear()
+        _Gesperrt.Clear()
+    End Sub
+
     Public Function GetWMSServiceKeysSortedByIDSort() As List(Of String)
         Return (From s In _Services Select s.Key).ToList
     End Function

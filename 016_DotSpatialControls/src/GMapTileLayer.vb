@@ -128,7 +128,7 @@ Imports DotSpatial.Data
         End Get
         Set(value As clsGMapFunctions.eStandardWebTileMaps)
             ' NoDefinition is ignored on set, so the current provider stays in place.
-            If value <> eStandardWebTileMaps.NoDefinition Then
+            If value <> 0 Then
                 MapProvider = GetMapProvider(value)
             End If
         End Set
@@ -697,7 +697,7 @@ Imports DotSpatial.Data
             If _IsNoCheckWebConnection Then
                 _HasWebConnection = True
             Else
-                _HasWebConnection = clsGlobalFunctions.CheckWebConnection(Proxy, "https://www.google.de")
+                _HasWebConnection = NORNERIO.Standard.Components.clsGlobalFunctions.CheckWebConnection(Proxy, "https://www.google.de")
             End If
 
             ' Both caches are cleared first so that a store chosen on an earlier call is not
@@ -747,7 +747,7 @@ Imports DotSpatial.Data
             _LegendItemVisible = True
 
             Res = New clsRessourcen
-            _SymbolImage = Res.GetImage(eIcons16.checkbox_on)
+            _SymbolImage = Res.GetImage(eIcons16.Checkbox)
 
             ' The key is derived from the provider Id, so two layers using the same provider
             ' get the same key.

@@ -510,7 +510,7 @@ Imports NORNERIO.Standard.RessourcenFiles
             _LegendItemVisible = True
             Dim Ressource As New clsRessourcen
             ' The legend symbol image is loaded only after a successful lookup.
-            _SymbolImage = Ressource.GetImage(eIcons16.Topo25)
+            _SymbolImage = Ressource.GetImage(eIcons16.MagicMaps)
             ' The key is always derived from the code here, e.g. "D_5" gives
             ' "TourExplorer_D_5"; the Key setter does nothing.
             _Key = "TourExplorer_" & MapCode
@@ -553,7 +553,7 @@ Imports NORNERIO.Standard.RessourcenFiles
                 ' CInt rounds the view bounds to whole map units, e.g. a MinX of 3512345.6
                 ' becomes 3512346.
                 SelInfo = MagicMaps.SetArea(CInt(args.GeographicExtents.MinX), CInt(args.GeographicExtents.MinY), CInt(args.GeographicExtents.MaxX), CInt(args.GeographicExtents.MaxY))
-                If SelInfo = clsTourExplorer.SelectionInfo.NotOk Then Exit Sub
+                If SelInfo = clsTourExplorer.SelectionInfo.OutOfMap Then Exit Sub
                 ' The image is drawn at the origin, so it is taken to cover the whole image
                 ' rectangle. It replaces the previous image field; Dispose releases only the
                 ' last one.

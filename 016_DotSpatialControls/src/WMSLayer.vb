@@ -703,7 +703,7 @@ Public Class WMSLayer
                 _LegendItemVisible = True
             End If
             Dim res As New clsRessourcen
-            _SymbolImage = res.GetImage(eIcons16.WorldMap)
+            _SymbolImage = res.GetImage(eIcons16.Earth)
             ' With BasisURL "A" and Layer "B", the key is "WMS_A_B". It is case-sensitive and is
             ' not trimmed.
             _Key = "WMS_" & Me.WMSService.BasisURL & "_" & Me.WMSService.Layer

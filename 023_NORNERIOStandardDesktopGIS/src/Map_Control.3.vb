@@ -196,7 +196,7 @@ Partial Public Class Map_Control
                 If TypeOf oLayer Is FeatureLayer Then
                     If CType(oLayer, FeatureLayer).FeatureSet.Filename.Trim.ToLower = FileName.Trim.ToLower Then Return True
                 ElseIf TypeOf oLayer Is ImageLayer Then
-                    If CType(oLayer, ImageLayer).Image.Filename.Trim.ToLower = FileName.Trim.ToLower Then Return True
+                    If CType(oLayer, ImageLayer).Filename.Trim.ToLower = FileName.Trim.ToLower Then Return True
                 End If
             Next
 
@@ -319,17 +319,17 @@ Partial Public Class Map_Control
 
                 Dim lVersions As List(Of Integer)
 
-                lVersions = MagicMaps.GetAllVersions(clsTourExplorer.eCountry.Germany)
+                lVersions = MagicMaps.GetAllVersions(clsTourExplorer.eCountry.Deutschland)
                 For Each iVersion As Integer In lVersions
                     _MagicMapsMaps.Add("D_" & iVersion)
                 Next
 
-                lVersions = MagicMaps.GetAllVersions(clsTourExplorer.eCountry.Austria)
+                lVersions = MagicMaps.GetAllVersions(clsTourExplorer.eCountry.Österreich)
                 For Each iVersion As Integer In lVersions
                     _MagicMapsMaps.Add("A_" & iVersion)
                 Next
 
-                lVersions = MagicMaps.GetAllVersions(clsTourExplorer.eCountry.Switzerland)
+                lVersions = MagicMaps.GetAllVersions(clsTourExplorer.eCountry.Schweiz)
                 For Each iVersion As Integer In lVersions
                     _MagicMapsMaps.Add("CH_" & iVersion)
                 Next
@@ -412,7 +412,7 @@ Partial Public Class Map_Control
 
 #Region " Functions "
 
-    Public Sub Dispose()
+    Public Overloads Sub Dispose()
 
         ' The layers are cleared from the map first, so the map no longer references the identify
         ' and edit objects disposed next.
@@ -494,24 +494,24 @@ Partial Public Class Map_Control
         AllowDrop = True
         Map.IsZoomedToMaxExtent = False
 
-        cmdAddFile.Image = Me.Res.GetImage(eIcons16.Open_Folder_16x16)
-        cmdAddMagicMaps.Image = Me.Res.GetImage(eIcons16.MagicMap16)
-        cmdAddWebTileServer.Image = Me.Res.GetImage(eIcons16.Image_New_16x16)
-        cmdPan.Image = Me.Res.GetImage(eIcons16.Pan_16x16)
-        cmdZoomIn.Image = Me.Res.GetImage(eIcons16.ZoomIn_16x16)
-        cmdZoomOut.Image = Me.Res.GetImage(eIcons16.ZoomOut_16x16)
-        cmdZoomAll.Image = Me.Res.GetImage(eIcons16.Maximize_16x16)
-        cmdIdentify.Image = Me.Res.GetImage(eIcons16.Info_16x16)
-        cmdOpenProject.Image = Me.Res.GetImage(eIcons16.Coordinates_16x16)
-        cmdSaveProject.Image = Me.Res.GetImage(eIcons16.Save_16x16)
-        cmdSelectFeatures.Image = Me.Res.GetImage(eIcons16.Filter_16x16)
-        cmdEditFeature.Image = Me.Res.GetImage(eIcons16.Delete_X_16x16)
-        cmdCreateFeature.Image = Me.Res.GetImage(eIcons16.New_Shape_Polygon_16x16)
-        cmdCreateShapeFile.Image = Me.Res.GetImage(eIcons16.ShapeFile_16x16)
-        cmdAddShapeField.Image = Me.Res.GetImage(eIcons16.PlusSign_16x16)
-        cmdShowLayoutForm.Image = Me.Res.GetImage(eIcons16.Printer_16x16)
-        cmdZoomToSelection.Image = Me.Res.GetImage(eIcons16.Magnify_16x16)
-        cmdClearSelection.Image = Me.Res.GetImage(eIcons16.Remove_16x16)
+        cmdAddFile.Image = Me.Res.GetImage(eIcons16.Folder)
+        cmdAddMagicMaps.Image = Me.Res.GetImage(eIcons16.MagicMaps)
+        cmdAddWebTileServer.Image = Me.Res.GetImage(eIcons16.Layer)
+        cmdPan.Image = Me.Res.GetImage(eIcons16.Arrow_Right_Blue)
+        cmdZoomIn.Image = Me.Res.GetImage(eIcons16.Zoom_In)
+        cmdZoomOut.Image = Me.Res.GetImage(eIcons16.Zoom_Out)
+        cmdZoomAll.Image = Me.Res.GetImage(eIcons16.Zoom_100)
+        cmdIdentify.Image = Me.Res.GetImage(eIcons16.Information_2)
+        cmdOpenProject.Image = Me.Res.GetImage(eIcons16.Earth_Location)
+        cmdSaveProject.Image = Me.Res.GetImage(eIcons16.Save)
+        cmdSelectFeatures.Image = Me.Res.GetImage(eIcons16.Filter)
+        cmdEditFeature.Image = Me.Res.GetImage(eIcons16.Delete)
+        cmdCreateFeature.Image = Me.Res.GetImage(eIcons16.Shape_Polygon_Add)
+        cmdCreateShapeFile.Image = Me.Res.GetImage(eIcons16.Shapefile_New)
+        cmdAddShapeField.Image = Me.Res.GetImage(eIcons16.Add_Green)
+        cmdShowLayoutForm.Image = Me.Res.GetImage(eIcons16.Printer)
+        cmdZoomToSelection.Image = Me.Res.GetImage(eIcons16.Zoom)
+        cmdClearSelection.Image = Me.Res.GetImage(eIcons16.Delete_2)
 
         ' The TourExplorer button appears only when at least one installed version is found.
         If InstalledMagicMaps.Count = 0 Then

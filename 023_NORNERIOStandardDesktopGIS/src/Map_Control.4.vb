@@ -91,19 +91,19 @@ Partial Public Class Map_Control
         'Diverse
         oControl.AddToolStripMenuItem(_ContextMenu,
                                       cMenu_Zoom_In.ToString, "Vergrößern",
-                                      cMenu_Zoom_In.ToString, oRessource.GetImage(eIcons16.IconZoomInIcon16),
+                                      cMenu_Zoom_In.ToString, oRessource.GetImage(eIcons16.Zoom_In),
                                       "Vergrößern", ToolStripItemDisplayStyle.ImageAndText,
                                       AddressOf Menu_Clicked, Keys.None)
 
         oControl.AddToolStripMenuItem(_ContextMenu,
                                       cMenu_Zoom_Out.ToString, "Verkleinern",
-                                      cMenu_Zoom_Out.ToString, oRessource.GetImage(eIcons16.IconZoomOutIcon16),
+                                      cMenu_Zoom_Out.ToString, oRessource.GetImage(eIcons16.Zoom_Out),
                                       "Verkleinern", ToolStripItemDisplayStyle.ImageAndText,
                                       AddressOf Menu_Clicked, Keys.None)
 
         oControl.AddToolStripMenuItem(_ContextMenu,
                                       cMenu_Zoom_All.ToString, "Zoom auf volle Ausdehnung",
-                                      cMenu_Zoom_All.ToString, oRessource.GetImage(eIcons16.IconPanToFullExtentIcon16),
+                                      cMenu_Zoom_All.ToString, oRessource.GetImage(eIcons16.Zoom_100),
                                       "Zoom auf volle Ausdehnung", ToolStripItemDisplayStyle.ImageAndText,
                                       AddressOf Menu_Clicked, Keys.None)
 
@@ -121,7 +121,7 @@ Partial Public Class Map_Control
 
         oControl.AddToolStripMenuItem(_ContextMenu,
                                       cMenu_Zoom_Prev_Extent.ToString, "Zoom auf vorherige Ausdehnung",
-                                      cMenu_Zoom_Prev_Extent.ToString, oRessource.GetImage(eIcons16.IconPanToMapExtentIcon16),
+                                      cMenu_Zoom_Prev_Extent.ToString, oRessource.GetImage(eIcons16.Zoom_Windows),
                                       "Zoom auf vorherige Ausdehnung", ToolStripItemDisplayStyle.ImageAndText,
                                       AddressOf Menu_Clicked, Keys.None)
 
@@ -129,7 +129,7 @@ Partial Public Class Map_Control
 
         oControl.AddToolStripMenuItem(_ContextMenu,
                                       cMenu_Refresh_Map.ToString, "Ansicht aktualisieren",
-                                      cMenu_Refresh_Map.ToString, oRessource.GetImage(eIcons16.IconRefreshIcon16),
+                                      cMenu_Refresh_Map.ToString, oRessource.GetImage(eIcons16.Refresh),
                                       "Ansicht aktualisieren", ToolStripItemDisplayStyle.ImageAndText,
                                       AddressOf Menu_Clicked, Keys.None)
 
@@ -144,19 +144,19 @@ Partial Public Class Map_Control
 
         oControl.AddToolStripMenuItem(_ContextMenu,
                                       cMenu_Selection_Clear.ToString, "Auswahl aufheben",
-                                      cMenu_Selection_Clear.ToString, oRessource.GetImage(eIcons16.IconDeleteSmallIcon16),
+                                      cMenu_Selection_Clear.ToString, oRessource.GetImage(eIcons16.Delete),
                                       "Auswahl aufheben", ToolStripItemDisplayStyle.ImageAndText,
                                       AddressOf Menu_Clicked, Keys.None)
 
         oControl.AddToolStripMenuItem(_ContextMenu,
                                       cMenu_Selection_Delete.ToString, "Ausgewählte Elemente löschen",
-                                      cMenu_Selection_Delete.ToString, oRessource.GetImage(eIcons16.IconRubberIcon16),
+                                      cMenu_Selection_Delete.ToString, oRessource.GetImage(eIcons16.Shape_Delete),
                                       "Ausgewählte Elemente löschen", ToolStripItemDisplayStyle.ImageAndText,
                                       AddressOf Menu_Clicked, Keys.None)
 
         oControl.AddToolStripMenuItem(_ContextMenu,
                                       cMenu_Selection_Export.ToString, "Auswahl exportieren",
-                                      cMenu_Selection_Export.ToString, oRessource.GetImage(eIcons16.IconExportIcon16),
+                                      cMenu_Selection_Export.ToString, oRessource.GetImage(eIcons16.ExportShape),
                                       "Auswahl exportieren", ToolStripItemDisplayStyle.ImageAndText,
                                       AddressOf Menu_Clicked, Keys.None)
 
@@ -165,7 +165,7 @@ Partial Public Class Map_Control
         'Bild umwandeln
         oControl.AddToolStripMenuItem(_ContextMenu,
                                       cMenu_Save_Image.ToString, "Karte als Bild speichern...",
-                                      cMenu_Save_Image.ToString, oRessource.GetImage(eIcons16.IconSaveIcon16),
+                                      cMenu_Save_Image.ToString, oRessource.GetImage(eIcons16.Picture_Save),
                                       "Karte als Bild speichern...", ToolStripItemDisplayStyle.ImageAndText,
                                       AddressOf Menu_Clicked, Keys.None)
 

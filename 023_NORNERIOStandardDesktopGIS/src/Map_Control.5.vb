@@ -218,7 +218,7 @@ Partial Public Class Map_Control
         Dim Fehlertext As String = ""
         ' Providers outside the listed cases need no credentials and go straight on to the layer.
         Select Case clsGMapFunctions.GetEnumFromGUID(MapProvider.Id.ToString)
-            Case clsGMapFunctions.eStandardWebTileMaps.BingHybrid
+            Case clsGMapFunctions.eStandardWebTileMaps.BingHybridMapProvider
                 If Me.BingAPIKey.Trim = "" Then
                     Fehlertext = "Zur Nutzung der Bing-Maps Karten ist die Angabe eines Bing-API-Keys erforderlich." & vbNewLine & vbNewLine &
                                  "Bitte geben Sie den Bing-API-Key in den Optionen an."
@@ -226,20 +226,20 @@ Partial Public Class Map_Control
                 ' The key is assigned even when empty; the message check below then stops the add
                 ' before any layer is built.
                 CType(MapProvider, GMap.NET.MapProviders.BingHybridMapProviderAPI).BingAPIKey = Me.BingAPIKey
-            Case clsGMapFunctions.eStandardWebTileMaps.BingMap
+            Case clsGMapFunctions.eStandardWebTileMaps.BingMapProvider
                 If Me.BingAPIKey.Trim = "" Then
                     Fehlertext = "Zur Nutzung der Bing-Maps Karten ist die Angabe eines Bing-API-Keys erforderlich." & vbNewLine & vbNewLine &
                                  "Bitte geben Sie den Bing-API-Key in den Optionen an."
                 End If
                 CType(MapProvider, GMap.NET.MapProviders.BingMapProviderAPI).BingAPIKey = Me.BingAPIKey
-            Case clsGMapFunctions.eStandardWebTileMaps.BingSatellite
+            Case clsGMapFunctions.eStandardWebTileMaps.BingSatelliteMapProvider
                 If Me.BingAPIKey.Trim = "" Then
                     Fehlertext = "Zur Nutzung der Bing-Maps Karten ist die Angabe eines Bing-API-Keys erforderlich." & vbNewLine & vbNewLine &
                                  "Bitte geben Sie den Bing-API-Key in den Optionen an."
                 End If
                 CType(MapProvider, GMap.NET.MapProviders.BingSatelliteMapProviderAPI).BingAPIKey = Me.BingAPIKey
 
-            Case clsGMapFunctions.eStandardWebTileMaps.HereMap
+            Case clsGMapFunctions.eStandardWebTileMaps.HereMapProvider
                 ' Both Here checks write the same text, so one missing value or both give a single
                 ' message.
                 If Me.HereMapAppCode.Trim = "" Then
@@ -253,7 +253,7 @@ Partial Public Class Map_Control
                 CType(MapProvider, GMap.NET.MapProviders.HereMapProvider).AppID = Me.HereMapAppID
                 CType(MapProvider, GMap.NET.MapProviders.HereMapProvider).AppKey = Me.HereMapAppCode
 
-            Case clsGMapFunctions.eStandardWebTileMaps.HereSattelite
+            Case clsGMapFunctions.eStandardWebTileMaps.HereSatelliteMapProvider
                 If Me.HereMapAppCode.Trim = "" Then
                     Fehlertext = "Zur Nutzung der Here Karten ist die Angabe einer App-ID und eines App-Codes erforderlich." & vbNewLine & vbNewLine &
                                  "Bitte geben Sie die App-ID und den App-Code in den Optionen an."
@@ -265,7 +265,7 @@ Partial Public Class Map_Control
                 CType(MapProvider, GMap.NET.MapProviders.HereSateliteMapProvider).AppID = Me.HereMapAppID
                 CType(MapProvider, GMap.NET.MapProviders.HereSateliteMapProvider).AppKey = Me.HereMapAppCode
 
-            Case clsGMapFunctions.eStandardWebTileMaps.HereHybrid
+            Case clsGMapFunctions.eStandardWebTileMaps.HereHybridMapProvider
                 If Me.HereMapAppCode.Trim = "" Then
                     Fehlertext = "Zur Nutzung der Here Karten ist die Angabe einer App-ID und eines App-Codes erforderlich." & vbNewLine & vbNewLine &
                                  "Bitte geben Sie die App-ID und den App-Code in den Optionen an."

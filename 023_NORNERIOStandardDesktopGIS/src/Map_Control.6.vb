@@ -341,7 +341,7 @@ Partial Public Class Map_Control
                 ' A missing or already loaded file stops the whole batch with False; files added
                 ' before it stay on the map.
                 If System.IO.File.Exists(cFileName) = False Then Return False
-                If LayerFileExists(cFileName) = True Then Return False
+                If LayerExistsByFile(cFileName) = True Then Return False
                 SetStatusBarText(eStatusBarText.Status, "Öffne Datei: " & System.IO.Path.GetFileName(cFileName), True)
                 ' Each file is added without its own refresh; at most one RefreshMap runs after
                 ' the loop.
@@ -405,7 +405,7 @@ Partial Public Class Map_Control
             SetWaitCursor(True)
             _LoadingInProgress = True
             If System.IO.File.Exists(FileName) = False Then Return ""
-            If LayerFileExists(FileName) = True Then Return ""
+            If LayerExistsByFile(FileName) = True Then Return ""
             SetStatusBarText(eStatusBarText.Status, "Öffne Datei: " & System.IO.Path.GetFileName(FileName), True)
 
 
@@ -419,7 +419,7 @@ Partial Public Class Map_Control
                         If TypeOf oLayer Is FeatureLayer Then
                             ' A layer file pointing at a shapefile already on the map is rejected
                             ' before it is added.
-                            If LayerFileExists(CType(oLayer, FeatureLayer).FeatureSet.Filename.Trim()) = True Then Return ""
+                            If LayerExistsByFile(CType(oLayer, FeatureLayer).FeatureSet.Filename.Trim()) = True Then Return ""
                         End If
                         Map.Layers.Add(oLayer)
                     End If

@@ -172,12 +172,12 @@ Public Class Map_DataTable
     End Sub
 
     Private Sub Init()
-        cmdAddField.Image = _Res.GetImage(eIcons16.Plus)
-        cmdEditData.Image = _Res.GetImage(eIcons16.EditTable)
-        cmdShowSelected.Image = _Res.GetImage(eIcons16.Konformitaetspruefung)
+        cmdAddField.Image = _Res.GetImage(eIcons16.Add_Green)
+        cmdEditData.Image = _Res.GetImage(eIcons16.Table_Row_Edit)
+        cmdShowSelected.Image = _Res.GetImage(eIcons16.Document_Check)
         cmdCloseTable.Image = _Res.GetImage(eIcons16.close)
-        cmdEditDataCommit.Image = _Res.GetImage(eIcons16.GoodBoxed)
-        cmdEditDataCancel.Image = _Res.GetImage(eIcons16.edit_removeIcon)
+        cmdEditDataCommit.Image = _Res.GetImage(eIcons16.Check)
+        cmdEditDataCancel.Image = _Res.GetImage(eIcons16.Delete)
 
         Create_ContextMenu()
 
@@ -393,7 +393,7 @@ Public Class Map_DataTable
         _ContextMenu = New ContextMenuStrip
         _ContextMenu.LayoutStyle = ToolStripLayoutStyle.Table
 
-        cComp.AddToolStripMenuItem(_ContextMenu, cContextMenu_CopyValue.ToString, "Kopieren", cContextMenu_CopyValue, cRes.GetImage(eIcons16.Kopieren), "Kopieren", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
+        cComp.AddToolStripMenuItem(_ContextMenu, cContextMenu_CopyValue.ToString, "Kopieren", cContextMenu_CopyValue, cRes.GetImage(eIcons16.Copy), "Kopieren", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
         cComp.AddToolStripMenuItem(_ContextMenu, cContextMenu_Set_Filter.ToString, "Auswahlbasierter Filter", cContextMenu_Set_Filter, Nothing, "Auswahlbasierter Filter", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
         cComp.AddToolStripSeparator(_ContextMenu, "", Nothing)

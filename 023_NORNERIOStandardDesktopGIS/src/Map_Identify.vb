@@ -84,7 +84,7 @@ Public Class Map_Identify
         InitializeComponent()
 
         Dim rr As New clsRessourcen
-        cmdClose.Image = rr.GetImage(eIcons16.Close_7005)
+        cmdClose.Image = rr.GetImage(eIcons16.Close)
 
         ContextMenu_Init()
     End Sub
@@ -101,7 +101,7 @@ Public Class Map_Identify
             .ShowItemToolTips = True
         End With
 
-        cc.AddToolStripMenuItem(_ContextMenu, cCMenu_List_CopyValue.ToString, "Kopieren", cCMenu_List_CopyValue, RS.GetImage(eIcons16.Copy_7148), "Kopieren", 3, AddressOf Menu_Clicked, Keys.None)
+        cc.AddToolStripMenuItem(_ContextMenu, cCMenu_List_CopyValue.ToString, "Kopieren", cCMenu_List_CopyValue, RS.GetImage(eIcons16.Copy), "Kopieren", 3, AddressOf Menu_Clicked, Keys.None)
         cc.AddToolStripSeparator(_ContextMenu, cCMenu_List_MultiBaseCS_Seperator.ToString, cCMenu_List_MultiBaseCS_Seperator)
 
         cc.AddToolStripMenuItem(_ContextMenu, cCMenu_List_ShowEingabe.ToString, "Eingabe-Ansicht", cCMenu_List_ShowEingabe, Nothing, "Eingabe-Ansicht", 1, AddressOf Menu_Clicked, Keys.None)

@@ -70,11 +70,11 @@ Partial Class frmCreateShapeField
         Me.txtFieldName.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtFieldName.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtFieldName.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtFieldName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ButtonImageEmpty
+        Me.txtFieldName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtFieldName.ButtonTabStop = False
         Me.txtFieldName.ButtonToolTip = ""
         Me.txtFieldName.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtFieldName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UserSelection
+        Me.txtFieldName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtFieldName.ContextMenuInt = Nothing
         Me.txtFieldName.DisplayText = ""
         Me.txtFieldName.EingabeToolTip = ""
@@ -111,7 +111,7 @@ Partial Class frmCreateShapeField
         Me.txtFieldName.TextBackColor = System.Drawing.SystemColors.ControlLightLight
         Me.txtFieldName.TextColor = System.Drawing.Color.Black
         Me.txtFieldName.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtFieldName.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtFieldName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtFieldName.Value = ""
         '
         'cboFieldType
@@ -122,11 +122,11 @@ Partial Class frmCreateShapeField
         Me.cboFieldType.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboFieldType.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboFieldType.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboFieldType.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ButtonImageEmpty
+        Me.cboFieldType.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboFieldType.ButtonTabStop = False
         Me.cboFieldType.ButtonToolTip = ""
         Me.cboFieldType.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboFieldType.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UserSelection
+        Me.cboFieldType.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboFieldType.ContextMenuInt = Nothing
         Me.cboFieldType.DisplayText = ""
         Me.cboFieldType.EingabeToolTip = ""
@@ -163,7 +163,7 @@ Partial Class frmCreateShapeField
         Me.cboFieldType.TextBackColor = System.Drawing.SystemColors.ControlLightLight
         Me.cboFieldType.TextColor = System.Drawing.Color.Black
         Me.cboFieldType.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboFieldType.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.cboFieldType.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboFieldType.Value = ""
         '
         'txtFieldSize
@@ -174,11 +174,11 @@ Partial Class frmCreateShapeField
         Me.txtFieldSize.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtFieldSize.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtFieldSize.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtFieldSize.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ButtonImageEmpty
+        Me.txtFieldSize.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtFieldSize.ButtonTabStop = False
         Me.txtFieldSize.ButtonToolTip = ""
         Me.txtFieldSize.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtFieldSize.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UserSelection
+        Me.txtFieldSize.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtFieldSize.ContextMenuInt = Nothing
         Me.txtFieldSize.DisplayText = ""
         Me.txtFieldSize.EingabeToolTip = ""
@@ -215,7 +215,7 @@ Partial Class frmCreateShapeField
         Me.txtFieldSize.TextBackColor = System.Drawing.SystemColors.ControlLightLight
         Me.txtFieldSize.TextColor = System.Drawing.Color.Black
         Me.txtFieldSize.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtFieldSize.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtFieldSize.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtFieldSize.Value = ""
         '
         'frmCreateShapeField

@@ -85,11 +85,11 @@ Partial Class frmCreateShapeFile
         Me.cboFeatureType.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboFeatureType.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboFeatureType.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboFeatureType.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.cboFeatureType.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboFeatureType.ButtonTabStop = False
         Me.cboFeatureType.ButtonToolTip = ""
         Me.cboFeatureType.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboFeatureType.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.None
+        Me.cboFeatureType.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboFeatureType.ContextMenuInt = Nothing
         Me.cboFeatureType.DisplayText = ""
         Me.cboFeatureType.EingabeToolTip = ""
@@ -126,7 +126,7 @@ Partial Class frmCreateShapeFile
         Me.cboFeatureType.TextBackColor = System.Drawing.SystemColors.ControlLightLight
         Me.cboFeatureType.TextColor = System.Drawing.Color.Black
         Me.cboFeatureType.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboFeatureType.Type = NORNERIO.Standard.Controls.Eingabe.eType.Liste
+        Me.cboFeatureType.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboFeatureType.Value = ""
         '
         'txtFileName
@@ -137,11 +137,11 @@ Partial Class frmCreateShapeFile
         Me.txtFileName.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtFileName.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtFileName.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtFileName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtFileName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtFileName.ButtonTabStop = False
         Me.txtFileName.ButtonToolTip = ""
         Me.txtFileName.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtFileName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.None
+        Me.txtFileName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtFileName.ContextMenuInt = Nothing
         Me.txtFileName.DisplayText = ""
         Me.txtFileName.EingabeToolTip = ""
@@ -178,7 +178,7 @@ Partial Class frmCreateShapeFile
         Me.txtFileName.TextBackColor = System.Drawing.SystemColors.ControlLightLight
         Me.txtFileName.TextColor = System.Drawing.Color.Black
         Me.txtFileName.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtFileName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textfeld
+        Me.txtFileName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtFileName.Value = ""
         '
         'frmCreateShapeFile

@@ -85,7 +85,7 @@ Public Class frmCreateShapeFile
         ' The field is read-only, so this save dialog is the only way to set the name. It opens on
         ' the current value.
         sFileName = txtFileName.Value
-        DialogType = NORNERIO.Standard.Controls.Eingabe.eDialogType.SaveFile
+        DialogType = NORNERIO.Standard.Controls.Eingabe.eDialogType.SaveFileDialog
         Title = "Shape-Datei erzeugen ..."
         FileFilter = "ESRI Shape-Datei (*.shp)|*.shp"
         FilterIndex = 1

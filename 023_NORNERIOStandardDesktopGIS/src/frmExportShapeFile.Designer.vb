@@ -72,7 +72,7 @@ Partial Class frmExportShapeFile
         Me.txtFileName.ButtonTabStop = False
         Me.txtFileName.ButtonToolTip = ""
         Me.txtFileName.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtFileName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Standard
+        Me.txtFileName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtFileName.ContextMenuInt = Nothing
         Me.txtFileName.DisplayText = ""
         Me.txtFileName.EingabeToolTip = ""
@@ -109,7 +109,7 @@ Partial Class frmExportShapeFile
         Me.txtFileName.TextBackColor = System.Drawing.SystemColors.ControlLightLight
         Me.txtFileName.TextColor = System.Drawing.Color.Black
         Me.txtFileName.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtFileName.Type = NORNERIO.Standard.Controls.Eingabe.eType.File
+        Me.txtFileName.Type = NORNERIO.Standard.Controls.Eingabe.eType.FileSave
         Me.txtFileName.Value = ""
         '
         'txtBuffer
@@ -124,7 +124,7 @@ Partial Class frmExportShapeFile
         Me.txtBuffer.ButtonTabStop = False
         Me.txtBuffer.ButtonToolTip = ""
         Me.txtBuffer.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBuffer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Standard
+        Me.txtBuffer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtBuffer.ContextMenuInt = Nothing
         Me.txtBuffer.DisplayText = ""
         Me.txtBuffer.EingabeToolTip = ""
@@ -161,7 +161,7 @@ Partial Class frmExportShapeFile
         Me.txtBuffer.TextBackColor = System.Drawing.SystemColors.ControlLightLight
         Me.txtBuffer.TextColor = System.Drawing.Color.Black
         Me.txtBuffer.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtBuffer.Type = NORNERIO.Standard.Controls.Eingabe.eType.File
+        Me.txtBuffer.Type = NORNERIO.Standard.Controls.Eingabe.eType.FileSave
         Me.txtBuffer.Value = ""
         '
         'cboEPSG
@@ -169,7 +169,7 @@ Partial Class frmExportShapeFile
         Me.cboEPSG.AllowedSystems = ""
         Me.cboEPSG.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.cboEPSG.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Unknown
+        Me.cboEPSG.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Unbekannt
         Me.cboEPSG.IsLabelBold = False
         Me.cboEPSG.IsLabelVisible = True
         Me.cboEPSG.Label = "Referenzsystem"

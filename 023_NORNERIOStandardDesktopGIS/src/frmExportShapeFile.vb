@@ -54,7 +54,7 @@ Public Class frmExportShapeFile
 
         ' Fügen Sie Initialisierungen nach dem InitializeComponent()-Aufruf hinzu.
 
-        cboEPSG.EPSG = clsCoordinateSystems.eKnownEPSGSystems.WGS1984
+        cboEPSG.EPSG = clsCoordinateSystems.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84
 
     End Sub
 
@@ -65,7 +65,7 @@ Public Class frmExportShapeFile
     Private Sub frmCreateShapeFile_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         ' A caller may set EPSG to Unknown after construction, so WGS 84 is applied again before
         ' the dialog appears.
-        If cboEPSG.EPSG = clsCoordinateSystems.eKnownEPSGSystems.Unknown Then cboEPSG.EPSG = clsCoordinateSystems.eKnownEPSGSystems.WGS1984
+        If cboEPSG.EPSG = clsCoordinateSystems.eKnownEPSGSystems.Unbekannt Then cboEPSG.EPSG = clsCoordinateSystems.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84
         txtFileName.Focus()
     End Sub
 
@@ -88,7 +88,7 @@ Public Class frmExportShapeFile
 
         ' The save dialog opens at the current file name and offers only .shp files.
         sFileName = txtFileName.Value
-        DialogType = Eingabe.eDialogType.Speichern
+        DialogType = Eingabe.eDialogType.SaveFileDialog
 
         Title = "Shape-Datei exportieren ..."
         FileFilter = "ESRI Shape-Datei (*.shp)|*.shp"

@@ -183,6 +183,8 @@ Namespace DotSpatial.Data
         ReadOnly Property FeatureType As FeatureType
         Property ParentFeatureSet As IFeatureSet
         Property Fid As Integer
+        Sub UpdateEnvelope()
+        Function Copy() As Feature
     End Interface
 
     Partial Public Class Feature
@@ -224,7 +226,7 @@ Namespace DotSpatial.Data
             End Get
         End Property
 
-        Public Function Copy() As Feature
+        Public Function Copy() As Feature Implements IFeature.Copy
             Return New Feature(Geometry.Copy()) With {.DataRow = DataRow, .ParentFeatureSet = ParentFeatureSet}
         End Function
     End Class
@@ -274,6 +276,10 @@ Namespace DotSpatial.Data
         Sub UpdateExtent()
         Sub InvalidateVertices()
         Sub Close()
+        Sub FillAttributes()
+        Function GetFeature(index As Integer) As IFeature
+        Function SelectIndices(region As Extent) As List(Of Integer)
+        Sub RemoveShapeAt(index As Integer)
     End Interface
 
     ''' <summary>Features with attributes and a projection; shapefiles go through NetTopologySuite.</summary>
@@ -373,7 +379,7 @@ Namespace DotSpatial.Data
             Return f
         End Function
 
-        Public Function GetFeature(index As Integer) As IFeature
+        Public Function GetFeature(index As Integer) As IFeature Implements IFeatureSet.GetFeature
             Return _features(index)
         End Function
 
@@ -470,7 +476,7 @@ Namespace DotSpatial.Data
             Next
             Dim prj = If(Projection Is Nothing, Nothing, Projection.ToEsriString())
             NetTopologySuite.IO.Esri.Shapefile.WriteAllFeatures(list, fileName, prj)
-            Filename = fileName
+            Me.Filename = fileName
             If String.IsNullOrEmpty(Name) Then Name = Path.GetFileNameWithoutExtension(fileName)
         End Sub
 
@@ -508,7 +514,7 @@ Namespace DotSpatial.Data
             Next
             Dim prjFile = Path.ChangeExtension(fileName, ".prj")
             If File.Exists(prjFile) Then Projection = ProjectionInfo.FromEsriString(File.ReadAllText(prjFile))
-            Filename = fileName
+            Me.Filename = fileName
             Name = Path.GetFileNameWithoutExtension(fileName)
             _extent = Nothing
         End Sub
@@ -541,9 +547,6 @@ Namespace DotSpatial.Data
         Public Function GetColumns() As DataColumn()
             Return DataTable.Columns.Cast(Of DataColumn)().ToArray()
         End Function
-
-        Public Sub FillAttributes()
-        End Sub
     End Class
 End Namespace
 

@@ -42,7 +42,7 @@ Namespace DotSpatial.Data
     End Class
 
     ''' <summary>A geometry read from binary data.</summary>
-    Public Class Shape
+    Partial Public Class Shape
         Private ReadOnly _Geometry As Geometry
         Public Sub New(geometry As Geometry)
             _Geometry = geometry
@@ -68,6 +68,9 @@ Namespace DotSpatial.Symbology
     ''' <summary>The selected features of a layer.</summary>
     Public Interface ISelection
         Function ToFeatureList() As List(Of DotSpatial.Data.IFeature)
+        ReadOnly Property Count As Integer
+        Sub Clear()
+        Function InvertSelection(region As NetTopologySuite.Geometries.Envelope, ByRef affectedArea As NetTopologySuite.Geometries.Envelope) As Boolean
     End Interface
 
 End Namespace

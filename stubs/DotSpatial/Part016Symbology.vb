@@ -83,6 +83,7 @@ Namespace DotSpatial.Symbology
 
     Public Interface IFrame
         Property ViewExtents As DotSpatial.Data.Extent
+        Property SmoothingMode As System.Drawing.Drawing2D.SmoothingMode
     End Interface
 
     Public Interface ICopyProperties

@@ -217,6 +217,7 @@ Namespace DotSpatial.Projections
             p.StandardParallel1 = d("lat_1")
             p.StandardParallel2 = d("lat_2")
             p.lat_ts = d("lat_ts")
+            p.lon_1 = d("lon_1") : p.lon_2 = d("lon_2")
             p.FalseEasting = d("x_0")
             p.FalseNorthing = d("y_0")
             If values.ContainsKey("k") Then p.ScaleFactor = d("k").Value
@@ -234,6 +235,7 @@ Namespace DotSpatial.Projections
                 p.FalseEasting = 500000
                 p.FalseNorthing = If(p.IsSouth, 10000000, 0)
             End If
+            p.SetRadians()
             If p.Proj4Name = "merc" AndAlso (values.ContainsKey("nadgrids") OrElse (values.ContainsKey("a") AndAlso values.ContainsKey("b") AndAlso values("a") = values("b"))) Then
                 p.IsPseudoMercator = True
             End If
@@ -365,8 +367,16 @@ Namespace DotSpatial.Projections
                 End Select
             Next
             If p.Proj4Name = "merc" AndAlso p.GeographicInfo.Datum.Spheroid.InverseFlattening = 0 Then p.IsPseudoMercator = True
+            p.SetRadians()
             Return p
         End Function
+
+        ''' <summary>Lam*/Phi* hold the central meridian, lon_1/lon_2, origin latitude and standard parallels in radians.</summary>
+        Private Sub SetRadians()
+            Dim rad = Function(v As Double?) If(v.HasValue, v.Value * Math.PI / 180.0, 0.0)
+            Lam0 = rad(CentralMeridian) : Lam1 = rad(lon_1) : Lam2 = rad(lon_2)
+            Phi0 = rad(LatitudeOfOrigin) : Phi1 = rad(StandardParallel1) : Phi2 = rad(StandardParallel2)
+        End Sub
 
         Public Function ToEsriString() As String
             Dim sph = GeographicInfo.Datum.Spheroid

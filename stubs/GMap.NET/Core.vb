@@ -146,12 +146,6 @@ Namespace GMap.NET
         ZERO_RESULTS = 2
     End Enum
 
-    Public Enum HelperLineOptions
-        DontShow
-        ShowAlways
-        ShowOnModifierKey
-    End Enum
-
     ''' <summary>A tile store (database or file cache) that keeps tile images by provider, position and zoom.</summary>
     Public Interface PureImageCache
         Function PutImageToCache(tile As Byte(), type As Integer, pos As GPoint, zoom As Integer) As Boolean

@@ -245,6 +245,11 @@ Namespace NORNERIO.Standard.WebTile.Geometrie
             Me.New(env.MinX, env.MinY, env.MaxX, env.MaxY)
         End Sub
 
+        ''' <summary>The same box as the DotSpatial extent (the GMap viewer hands layer extents on as Extent).</summary>
+        Public Shared Widening Operator CType(a As Ausdehnung) As DotSpatial.Data.Extent
+            Return If(a Is Nothing, Nothing, New DotSpatial.Data.Extent(a.MinX, a.MinY, a.MaxX, a.MaxY))
+        End Operator
+
         Public ReadOnly Property Links As Double
             Get
                 Return MinX

@@ -34,6 +34,7 @@ Namespace NORNERIO.Standard.WebTile.Steuerung
         OberesMouseEvent
         LinksHinweis
         StandardHinweisArt = MouseOver
+        zeigen = Immer
     End Enum
 
     ''' <summary>A point marker on the map.</summary>

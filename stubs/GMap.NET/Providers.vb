@@ -255,7 +255,7 @@ Namespace GMap.NET.MapProviders
     End Class
 
     ''' <summary>A WMTS/XYZ service with its settings (URL patterns, bounds, authentication).</summary>
-    Public Class WMTSProvider
+    Partial Public Class WMTSProvider
         Inherits OSMProvider
         Public Property UrlFormatOverlay As String = ""
         Public Property BasisURL As String = ""

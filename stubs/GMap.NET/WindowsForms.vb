@@ -53,7 +53,7 @@ Namespace GMap.NET.WindowsForms
         End Sub
     End Class
 
-    Public Class GMapRoute
+    Partial Public Class GMapRoute
         Inherits MapItem
         Private ReadOnly _points As New List(Of PointLatLng)
         ''' <summary>The line's points (overridden by items that keep their points under another type).</summary>
@@ -211,7 +211,7 @@ Namespace GMap.NET.WindowsForms
     End Class
 
     ''' <summary>The map control: position/zoom/provider state, pixel conversion, overlays and the map events.</summary>
-    Public Class GMapControl
+    Partial Public Class GMapControl
         Inherits UserControl
 
         Public Event OnMapZoomChanged As MapZoomChanged

@@ -22,6 +22,8 @@ Namespace ComponentFactory.Krypton.Toolkit
         FormMain = 28
         GridBackgroundSparkle = 29
         GridListCustom3 = 30
+        GridHeaderLights = 31
+        InputControlFormList = 32
     End Enum
 
     Public Enum PaletteState

@@ -160,3 +160,34 @@ Namespace ComponentFactory.Krypton.Toolkit
     End Class
 
 End Namespace
+
+Namespace ComponentFactory.Krypton.Toolkit
+
+    Partial Public Class KryptonHeader
+        ''' <summary>Kept as set; the header's size follows its Dock and AutoSize.</summary>
+        Public Property AutoSizeMode As AutoSizeMode = AutoSizeMode.GrowOnly
+    End Class
+
+End Namespace
+
+Namespace ComponentFactory.Krypton.Toolkit
+
+    Public Enum PaletteBorderStyle
+        ButtonStandalone = 0
+        ButtonForm = 1
+        ControlClient = 2
+        ControlLight = 3
+        CustomFixedBorderDotted = 4
+        FormFixed3D = 5
+        GridBackgroundSheet = 6
+        HeaderSecondary = 7
+        InputControlStandalone = 8
+        ListGroupCustom1 = 9
+    End Enum
+
+    Partial Public Class KryptonHeaderGroup
+        ''' <summary>Kept as set; the group draws its border through the WinForms base.</summary>
+        Public Property GroupBorderStyle As PaletteBorderStyle
+    End Class
+
+End Namespace

@@ -101,7 +101,7 @@ Namespace Syncfusion.Pdf
         End Function
     End Class
 
-    Public MustInherit Class PdfDocumentBase
+    Partial Public MustInherit Class PdfDocumentBase
         Public MustOverride Sub Save(Stream As Stream)
 
         Public Overridable Sub Close()
@@ -157,7 +157,7 @@ Namespace Syncfusion.Pdf
     End Class
 
     ''' <summary>One page; its graphics take positions in points from the top-left corner of the client area.</summary>
-    Public Class PdfPage
+    Partial Public Class PdfPage
         Private ReadOnly _Document As PdfDocument
         Private ReadOnly _Size As SizeF
         Private ReadOnly _Margins As PdfMargins
@@ -1113,7 +1113,7 @@ Namespace Syncfusion.Pdf.Grid
         Public Property ColumnSpan As Integer = 1
     End Class
 
-    Public Class PdfGridRow
+    Partial Public Class PdfGridRow
         Public ReadOnly Property Cells As New List(Of PdfGridCell)
         Public Property Height As Single = 0
     End Class

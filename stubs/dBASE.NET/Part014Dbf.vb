@@ -15,6 +15,10 @@ Namespace dBASE.NET
         Float = AscW("F"c)
         Logical = AscW("L"c)
         Numeric = AscW("N"c)
+        [Integer] = AscW("I"c)
+        [Double] = AscW("O"c)
+        Currency = AscW("Y"c)
+        DateTime = AscW("T"c)
     End Enum
 
     Public Class DbfField
@@ -39,7 +43,7 @@ Namespace dBASE.NET
         End Sub
     End Class
 
-    Public Class Dbf
+    Partial Public Class Dbf
         Private ReadOnly _encoding As Encoding
 
         Public ReadOnly Property Fields As New List(Of DbfField)

@@ -158,11 +158,11 @@ Public Class DataBaseConnectionDialog
             Return d
         End Get
         Set(ByVal value As DataBaseConnectionProperties)
+            ServerName = value.ServerName
             InitialCatalog = value.InitialCatalog
             IntegratedSecurity = value.IntegratedSecurity
             Password = value.Password
             SavePassword = value.SavePassword
-            ServerName = value.ServerName
             UserID = value.UserID
             If System.IO.File.Exists(SQLiteFile) And AllowSQLiteDatabase Then
 

@@ -301,7 +301,7 @@ Public Class FileList
                 .FilePath = FilePath
                 .FileName = FileName
                 .FileDate = FileDate
-                .FileSize = FileSize
+                .FileSize = CInt(FileSize)
             End With
 
             _Files.Add(NewItem)
@@ -345,7 +345,7 @@ Public Class FileList
                 .FilePath = FilePath
                 .FileName = IO.Path.GetFileName(FilePath)
                 .FileDate = FileInfo.CreationTime
-                .FileSize = FileInfo.Length
+                .FileSize = CInt(FileInfo.Length)
             End With
 
             _Files.Add(NewItem)
@@ -452,7 +452,7 @@ Public Class FileList
                 ' A missing file gets a generic icon, so a stale entry stays visible instead of
                 ' failing.
                 If Not System.IO.File.Exists(Datei.FilePath) Then
-                    r("Img") = Icons.GetArray(eIcons16.Bild_16x16_32bit_7216, System.Drawing.Imaging.ImageFormat.Png)
+                    r("Img") = Icons.GetArray(eIcons16.Warning, System.Drawing.Imaging.ImageFormat.Png)
                 Else
                     r("Img") = Icons.GetMimeArray(System.IO.Path.GetExtension(Datei.FilePath), System.Drawing.Imaging.ImageFormat.Png)
                 End If
@@ -605,9 +605,9 @@ Public Class FileList
 
         _MnuOpen = CreateMenuItem("Datei &öffnen...", CMNU_OPEN_FILE, Nothing, Nothing)
         _MnuSave = CreateMenuItem("Datei &speichern unter...", CMNU_SAVE_FILE, Nothing, Nothing)
-        _MnuUpload = CreateMenuItem("Datei auf Webserver &hochladen", CMNU_UPLOAD_FILE, Icons.GetImage(eIcons16.Aktion_16x16_32bit_7499), Nothing)
-        _MnuDownload = CreateMenuItem("Datei von Webserver &herunterladen", CMNU_DOWNLOAD_FILE, Icons.GetImage(eIcons16.Aktion_16x16_32bit_7500), Nothing)
-        _MnuDelete = CreateMenuItem("Datei &löschen", CMNU_DELETE_FILE, Icons.GetImage(eIcons16.Löschen_16x16_32bit_7024), Icons.GetImage(eIcons32.Löschen_32x32_32bit_3132))
+        _MnuUpload = CreateMenuItem("Datei auf Webserver &hochladen", CMNU_UPLOAD_FILE, Icons.GetImage(eIcons16.Upload), Nothing)
+        _MnuDownload = CreateMenuItem("Datei von Webserver &herunterladen", CMNU_DOWNLOAD_FILE, Icons.GetImage(eIcons16.Download), Nothing)
+        _MnuDelete = CreateMenuItem("Datei &löschen", CMNU_DELETE_FILE, Icons.GetImage(eIcons16.Delete), Icons.GetImage(eIcons32.Delete))
         _MnuEditData = CreateMenuItem("&Eintrag bearbeiten...", CMNU_EDIT_DATA_FILE, Nothing, Nothing)
 
         _ContextMenu.AddItem(_MnuOpen)

@@ -795,7 +795,7 @@ Namespace DevEx
 
                 [Handles] = _ViewDev.GetSelectedRows
 
-                For Each Zeile In [Handles]
+                For Each Zeile As Integer In [Handles]
                     If Zeile < 0 Then Continue For
                     Liste.Add(clsFunctions.NZ(_ViewDev.GetRowCellValue(Zeile, Spaltenname), "").ToString)
                 Next
@@ -838,7 +838,7 @@ Namespace DevEx
 
                 [Handles] = _ViewDev.GetSelectedRows
 
-                For Each Zeile In [Handles]
+                For Each Zeile As Integer In [Handles]
 
                     If Zeile < 0 Then Continue For
 

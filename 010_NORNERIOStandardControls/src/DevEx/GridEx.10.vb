@@ -320,7 +320,7 @@ Partial Public Class GridEx
             With MyDialog
                 .Filter = "Extensible Markup Language-Dateien (*.xml)|*.xml"
                 .FilterIndex = 1
-                FileName = Get34uFormSetting(Me.AppTitle, Me.RegistryName, KeyNameInt("LastExportXMLFile"), "")
+                FileName = Registry.Get34uFormSetting(Me.AppTitle, Me.RegistryName, KeyNameInt("LastExportXMLFile"), "")
 
                 If Not FileName.Trim = "" Then
                     .InitialDirectory = IO.Path.GetDirectoryName(FileName)
@@ -351,7 +351,7 @@ Partial Public Class GridEx
 
             ' The path is remembered only when it was chosen in the dialog; a passed file name is
             ' not stored.
-            Save34uFormSetting(Me.AppTitle, Me.RegistryName, KeyNameInt("LastExportXMLFile"), FileName)
+            Registry.Save34uFormSetting(Me.AppTitle, Me.RegistryName, KeyNameInt("LastExportXMLFile"), FileName)
         End If
 
         ' The old file is deleted before anything is written, so a later failure leaves no file at
@@ -673,7 +673,7 @@ Partial Public Class GridEx
             End If
             SB.Append(Spaltenname.Trim.ToUpper)
         Next
-        SettingColumns = Get34uFormSetting(Me.AppTitle, Me.RegistryName, KeyNameInt("Columns"), SB.ToString)
+        SettingColumns = Registry.Get34uFormSetting(Me.AppTitle, Me.RegistryName, KeyNameInt("Columns"), SB.ToString)
         SB.Clear()
 
         ' Die Spaltennamen als Array abspeichern
@@ -701,7 +701,7 @@ Partial Public Class GridEx
 
         ' The setting is saved even when RegistryName is blank, but the grid is only updated for a
         ' non-blank RegistryName.
-        Save34uFormSetting(Me.AppTitle, Me.RegistryName, KeyNameInt("Columns"), SB.ToString)
+        Registry.Save34uFormSetting(Me.AppTitle, Me.RegistryName, KeyNameInt("Columns"), SB.ToString)
 
         ' Die Spaltenelemente an den Grid zuweisen
 
@@ -740,14 +740,14 @@ Partial Public Class GridEx
 
         ' Die Spaltennamen aus den alten Grid-Einstellungen ermitteln
         Dim SB As Text.StringBuilder = New Text.StringBuilder
-        For Each Columnname In StandardColumns
+        For Each Columnname As String In StandardColumns
             If SB.Length > 0 Then
                 SB.Append("|")
             End If
             SB.Append(Columnname.Trim.ToUpper)
         Next
 
-        Dim Columns As String = Get34uFormSetting(Me.AppTitle, Me.RegistryName, KeyNameInt("Columns"), SB.ToString)
+        Dim Columns As String = Registry.Get34uFormSetting(Me.AppTitle, Me.RegistryName, KeyNameInt("Columns"), SB.ToString)
         Dim VarArray As String() = Columns.Split("|"c)
 
         With _ColSelection
@@ -803,7 +803,7 @@ Partial Public Class GridEx
     ''' </summary>
     Private Sub _ColSelection_ApplyButtonClick() Handles _ColSelection.ApplyButtonClick
         Dim SB As New System.Text.StringBuilder
-        Dim PflichtSpalten As List(Of String) = _ColSelection.Item(False)
+        Dim PflichtSpalten As List(Of String) = _ColSelection.CheckedItems(False)
 
         For Each feldname In AllwaysVisibleColumns
             If SB.Length > 0 Then
@@ -821,7 +821,7 @@ Partial Public Class GridEx
             SB.Append(feldname.Trim.ToUpper)
         Next
 
-        Save34uFormSetting(Me.AppTitle, Me.RegistryName, KeyNameInt("Columns"), SB.ToString)
+        Registry.Save34uFormSetting(Me.AppTitle, Me.RegistryName, KeyNameInt("Columns"), SB.ToString)
 
         ' Die Spaltenelemente an den Grid zuweisen
         ApplyColumnPropertiesToGrid()
@@ -882,23 +882,23 @@ Partial Public Class GridEx
         ' Only the aspects enabled by the IsSet flags are copied. The stored settings are copied,
         ' not the grid's live state, and a missing setting is copied as an empty value.
         If Me.IsSetVisibleColumns Then
-            Columns = Get34uFormSetting(Me.AppTitle, Me.RegistryName, KeyNameInt("Columns"), "")
-            Save34uFormSetting(Me.AppTitle, Me.RegistryName & "\ColumnSchema\" & SchemaName, "Columns", Columns)
+            Columns = Registry.Get34uFormSetting(Me.AppTitle, Me.RegistryName, KeyNameInt("Columns"), "")
+            Registry.Save34uFormSetting(Me.AppTitle, Me.RegistryName & "\ColumnSchema\" & SchemaName, "Columns", Columns)
         End If
 
         If Me.IsSetColumnsPosition Then
-            Columns = Get34uFormSetting(Me.AppTitle, Me.RegistryName, KeyNameInt("ColumnsPosition"), "")
-            Save34uFormSetting(Me.AppTitle, Me.RegistryName & "\ColumnSchema\" & SchemaName, "ColumnsPosition", Columns)
+            Columns = Registry.Get34uFormSetting(Me.AppTitle, Me.RegistryName, KeyNameInt("ColumnsPosition"), "")
+            Registry.Save34uFormSetting(Me.AppTitle, Me.RegistryName & "\ColumnSchema\" & SchemaName, "ColumnsPosition", Columns)
         End If
 
         If Me.IsSetColumnsWidth Then
-            Columns = Get34uFormSetting(Me.AppTitle, Me.RegistryName, KeyNameInt("ColumnsWidth"), "")
-            Save34uFormSetting(Me.AppTitle, Me.RegistryName & "\ColumnSchema\" & SchemaName, "ColumnsWidth", Columns)
+            Columns = Registry.Get34uFormSetting(Me.AppTitle, Me.RegistryName, KeyNameInt("ColumnsWidth"), "")
+            Registry.Save34uFormSetting(Me.AppTitle, Me.RegistryName & "\ColumnSchema\" & SchemaName, "ColumnsWidth", Columns)
         End If
 
         If Me.IsSetColumnsCaptions Then
-            Columns = Get34uFormSetting(Me.AppTitle, Me.RegistryName, KeyNameInt("ColumnsCaptions"), "")
-            Save34uFormSetting(Me.AppTitle, Me.RegistryName & "\ColumnSchema\" & SchemaName, "ColumnsCaptions", Columns)
+            Columns = Registry.Get34uFormSetting(Me.AppTitle, Me.RegistryName, KeyNameInt("ColumnsCaptions"), "")
+            Registry.Save34uFormSetting(Me.AppTitle, Me.RegistryName & "\ColumnSchema\" & SchemaName, "ColumnsCaptions", Columns)
         End If
 
         ' True is returned even when no IsSet flag is set and nothing was copied.

@@ -162,7 +162,7 @@ Namespace DevEx
 
             If RegistryType.Trim <> "" Then SchemaName &= "_" & RegistryType
 
-            Registry.DeleteSubKey(clsRegistry.eRegistryType.User, "Software\melrevik GmbH\" & AppTitle & "\FormSettings\" & RegistryName & "\ColumnSchema", SchemaName)
+            Registry.DeleteSubKey(clsRegistry.eRegistryType.HKEY_CURRENT_USER, "Software\melrevik GmbH\" & AppTitle & "\FormSettings\" & RegistryName & "\ColumnSchema", SchemaName)
             Return True
         End Function
 
@@ -373,7 +373,7 @@ Namespace DevEx
             ' Code page 1252 is the default when no encoding is given. On .NET this code page is
             ' only available after CodePagesEncodingProvider has been registered; otherwise
             ' GetEncoding throws.
-            If oEncoding Is Nothing Then oEncoding = Text.Encoding.GetEncoding(1252)
+            If oEncoding Is Nothing Then oEncoding = System.Text.Encoding.GetEncoding(1252)
 
             Dim dbf As New dBASE.NET.Dbf(oEncoding)
             dbf.Read(FileName)

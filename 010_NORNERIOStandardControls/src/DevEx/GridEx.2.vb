@@ -35,11 +35,6 @@ Namespace DevEx
 
 #Region "properties:"
 
-        ''' <summary>
-        ''' Shared, so one value holds for every GridEx in the process, and setting it from one form
-        ''' changes it for all grids.
-        ''' </summary>
-        Public Shared Property TabUeberspringtSpalten As Boolean
 
         ''' <summary>
         ''' Steuerung für die automatische Verteilung der Spalten im Grid.

@@ -128,7 +128,7 @@ Namespace DevEx
                     If Info.RowHandle < 0 Then Exit Sub
                     Dim Zeilenhandle As Integer = Info.RowHandle
                     Dim Zeilennummer As Integer = HandleZuZeilennummer(Zeilenhandle)
-                    Dim eSymbol As ZeilenkopfSymbolEventArgs = ZeilenkopfSymbolHolen(Zeilennummer, Function(Reserve As String) DevZellenwertLesen(Zeilennummer, Reserve))
+                    Dim eSymbol As ZeilenkopfSymbolEventArgs = ZeilenkopfSymbolHolen(Zeilennummer, Function(Reserve As String) DevFeldwertAusQuelle(Zeilennummer, Reserve))
                     If eSymbol Is Nothing Then Exit Sub
                     If eSymbol.Kurzinfo.Trim = "" Then Exit Sub
                     ' The handle is part of the object key, so moving to another row counts as a
@@ -140,7 +140,7 @@ Namespace DevEx
                     Dim Zeilenhandle As Integer = Info.RowHandle
                     Dim GridSpalte As GridColumn = Info.Column
                     Dim Kurzinfo As String = ""
-                    Dim eZelle As ZellFormatEventArgs = DevZellformatHolen(GridSpalte.FieldName, GridSpalte.ColumnType, HandleZuZeilennummer(Zeilenhandle), Function(Reserve As String) DevZellenwertLesen(Zeilenhandle, Reserve), Not GridSpalte.OptionsColumn.AllowEdit, "Kurzinfo", Color.Empty, Color.Empty, FontStyle.Regular)
+                    Dim eZelle As ZellFormatEventArgs = DevZellformatHolen(GridSpalte.FieldName, GridSpalte.ColumnType, HandleZuZeilennummer(Zeilenhandle), Function(Reserve As String) DevFeldwertAusQuelle(Zeilenhandle, Reserve), Not GridSpalte.OptionsColumn.AllowEdit, "Kurzinfo", Color.Empty, Color.Empty, FontStyle.Regular)
                     If eZelle IsNot Nothing Then Kurzinfo = clsFunctions.NZ(eZelle.Kurzinfo, "").ToString
                     ' When the formatting event gives no tooltip, the cell's display text is used
                     ' instead. Byte-array columns are skipped. A 300-character text shows only its
@@ -184,7 +184,7 @@ Namespace DevEx
 
             Dim Zeilenhandle As Integer = e.RowHandle
             Dim Zeilennummer As Integer = HandleZuZeilennummer(Zeilenhandle)
-            Dim eSymbol As ZeilenkopfSymbolEventArgs = ZeilenkopfSymbolHolen(Zeilennummer, Function(Reserve As String) DevZellenwertLesen(Zeilennummer, Reserve))
+            Dim eSymbol As ZeilenkopfSymbolEventArgs = ZeilenkopfSymbolHolen(Zeilennummer, Function(Reserve As String) DevFeldwertAusQuelle(Zeilennummer, Reserve))
             If eSymbol Is Nothing Then Exit Sub
 
             Dim Symbol As Image = eSymbol.Bild

@@ -16,7 +16,6 @@ Partial Public Class GridEx
 
 #Region " Eigenschaften, Variablen, Ereignisse "
 
-    Private Property _ViewDev As GridView
 
 #End Region
 

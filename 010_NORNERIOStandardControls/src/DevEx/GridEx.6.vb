@@ -30,7 +30,7 @@ Namespace DevEx
 
             'Grundschrift anwenden
             If (_ViewDev Is Nothing) Then Exit Sub
-            SetGridViewFont(_ViewDev, ListItemSize, ListItemFont)
+            clsFunctions.SetGridViewFont(_ViewDev, ListItemSize, ListItemFont)
 
             ' The footer uses the row font so its height matches the rows.
             _ViewDev.Appearance.FooterPanel.Font = _ViewDev.Appearance.Row.Font
@@ -574,7 +574,7 @@ Namespace DevEx
             For Each key As String In ht.Keys
                 Dim breite As Integer
                 ' Entries whose value is not a whole number are skipped.
-                If Integer.TryParse(NZ(ht(key), "").ToString().Trim(), breite) = False Then Continue For
+                If Integer.TryParse(clsFunctions.NZ(ht(key), "").ToString().Trim(), breite) = False Then Continue For
 
                 Dim oC As GridColumn = DevSpalte(key)
                 If oC Is Nothing Then Continue For

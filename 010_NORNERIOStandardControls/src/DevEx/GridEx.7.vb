@@ -276,7 +276,7 @@ Namespace DevEx
                     ' Keine gespeicherten Spalteninformationen: So tun als sei die Standardreihenfolge gespeichert und die prüfen
                     If _StandardColumns.Count > 0 Then
 
-                        For Each Wert In _StandardColumns
+                        For Each Wert As String In _StandardColumns
                             If Wert.Trim.ToUpper = FieldName.Trim.ToUpper Then
                                 Return True
                             End If

@@ -8,7 +8,6 @@ Imports NORNERIO.Standard.RessourcenFiles
 Namespace DevEx
 
     Partial Public Class GridEx
-        Inherits Controls.ctlBase
         Implements ISupportInitialize
 
 #Region "Ereignisse von DevExpress"
@@ -367,24 +366,24 @@ Namespace DevEx
 
             _MenuHelfer.HakenAnlegen(_ContextMenuInt, cCMenu_List_FilterBarEnabled, "Filterzeile anzeigen", Ressources.GetImage(eIcons16.Filter), "Filterzeile anzeigen", AddressOf Menu_Clicked)
             _MenuHelfer.TrennerSetzen(cCMenu_List_FilterBarEnabled_Seperator)
-            _MenuHelfer.EintragAnlegen(_ContextMenuInt, cCMenu_List_Items_AddToQuery, "Auswahlbasierter Filter", Ressources.GetImage(eIcons16.FilterUnen), "Auswahlbasierter Filter", AddressOf Menu_Clicked)
+            _MenuHelfer.EintragAnlegen(_ContextMenuInt, cCMenu_List_Items_AddToQuery, "Auswahlbasierter Filter", Ressources.GetImage(eIcons16.FilterBySelection), "Auswahlbasierter Filter", AddressOf Menu_Clicked)
             _MenuHelfer.EintragAnlegen(_ContextMenuInt, cCMenu_List_Items_ClearQuery, "Spaltenfilter entfernen", Ressources.GetImage(eIcons16.FilterDelete), "Spaltenfilter entfernen", AddressOf Menu_Clicked)
             _MenuHelfer.EintragAnlegen(_ContextMenuInt, cCMenu_List_Items_ClearAllQuery, "Alle Filter entfernen", Ressources.GetImage(eIcons16.FilterDelete), "Alle Filter entfernen", AddressOf Menu_Clicked)
             _MenuHelfer.TrennerSetzen(cCMenu_List_Items_Query_Seperator)
-            _MenuHelfer.EintragAnlegen(_ContextMenuInt, cCMenu_List_Items_Copy, "Kopieren", Ressources.GetImage(eIcons16.Kopieren), "Kopieren", AddressOf Menu_Clicked)
-            _MenuHelfer.EintragAnlegen(_ContextMenuInt, cCMenu_List_Sort_ASC, "Aufsteigend sortieren", Ressources.GetImage(eIcons16.SpalteAscending), "Aufsteigend sortieren", AddressOf Menu_Clicked)
-            _MenuHelfer.EintragAnlegen(_ContextMenuInt, cCMenu_List_Sort_DESC, "Absteigend sortieren", Ressources.GetImage(eIcons16.SpalteDescending), "Absteigend sortieren", AddressOf Menu_Clicked)
+            _MenuHelfer.EintragAnlegen(_ContextMenuInt, cCMenu_List_Items_Copy, "Kopieren", Ressources.GetImage(eIcons16.Copy), "Kopieren", AddressOf Menu_Clicked)
+            _MenuHelfer.EintragAnlegen(_ContextMenuInt, cCMenu_List_Sort_ASC, "Aufsteigend sortieren", Ressources.GetImage(eIcons16.SortASC), "Aufsteigend sortieren", AddressOf Menu_Clicked)
+            _MenuHelfer.EintragAnlegen(_ContextMenuInt, cCMenu_List_Sort_DESC, "Absteigend sortieren", Ressources.GetImage(eIcons16.SortDESC), "Absteigend sortieren", AddressOf Menu_Clicked)
             _MenuHelfer.TrennerSetzen(cCMenu_List_Sort_Seperator)
             _MenuHelfer.EintragAnlegen(_ContextMenuInt, cCMenu_List_RenameColumn, "Spalte umbenennen", Nothing, "Spalte umbenennen", AddressOf Menu_Clicked)
             _MenuHelfer.EintragAnlegen(_ContextMenuInt, cCMenu_List_RemoveColumn, "Spalte ausblenden", Nothing, "Spalte ausblenden", AddressOf Menu_Clicked)
             _MenuHelfer.TrennerSetzen(cCMenu_List_RemoveColumn_Seperator)
-            _MenuHelfer.EintragAnlegen(_ContextMenuInt, cCMenu_List_ShowColumnSelector, "Spaltenkonfiguration", Ressources.GetImage(eIcons16.Tabellenlayout), "Spaltenauswahl anpassen", AddressOf Menu_Clicked)
-            _MenuHelfer.EintragAnlegen(_ContextMenuInt, cCMenu_List_SetColumnWidths, "Spaltenbreiten anpassen", Ressources.GetImage(eIcons16.Tabellenbreite), "Spaltenbreiten anpassen", AddressOf Menu_Clicked)
+            _MenuHelfer.EintragAnlegen(_ContextMenuInt, cCMenu_List_ShowColumnSelector, "Spaltenkonfiguration", Ressources.GetImage(eIcons16.Table_Column_Edit), "Spaltenauswahl anpassen", AddressOf Menu_Clicked)
+            _MenuHelfer.EintragAnlegen(_ContextMenuInt, cCMenu_List_SetColumnWidths, "Spaltenbreiten anpassen", Ressources.GetImage(eIcons16.Table_Width), "Spaltenbreiten anpassen", AddressOf Menu_Clicked)
             Dim SubMenu As DevExpress.Utils.Menu.DXSubMenuItem
             SubMenu = _MenuHelfer.UntermenuAnlegen(_ContextMenuInt, cCMenu_List_ColumnSchema, "Benutzerschemas", Nothing)
-            _MenuHelfer.EintragAnlegen(SubMenu, cCMenu_List_ColumnSchemaLoad, "Spaltenkonfiguration laden", Ressources.GetImage(eIcons16.SchemaLaden), "Spaltenkonfiguration laden", AddressOf Menu_Clicked)
-            _MenuHelfer.EintragAnlegen(SubMenu, cCMenu_List_ColumnSchemaSave, "Spaltenkonfiguration speichern", Ressources.GetImage(eIcons16.SchemaSicherung), "Spaltenkonfiguration speichern", AddressOf Menu_Clicked)
-            _MenuHelfer.EintragAnlegen(SubMenu, cCMenu_List_ColumnSchemaDelete, "Spaltenkonfiguration löschen", Ressources.GetImage(eIcons16.SchemaLoeschen), "Spaltenkonfiguration löschen", AddressOf Menu_Clicked)
+            _MenuHelfer.EintragAnlegen(SubMenu, cCMenu_List_ColumnSchemaLoad, "Spaltenkonfiguration laden", Ressources.GetImage(eIcons16.FileOpen), "Spaltenkonfiguration laden", AddressOf Menu_Clicked)
+            _MenuHelfer.EintragAnlegen(SubMenu, cCMenu_List_ColumnSchemaSave, "Spaltenkonfiguration speichern", Ressources.GetImage(eIcons16.Save), "Spaltenkonfiguration speichern", AddressOf Menu_Clicked)
+            _MenuHelfer.EintragAnlegen(SubMenu, cCMenu_List_ColumnSchemaDelete, "Spaltenkonfiguration löschen", Ressources.GetImage(eIcons16.Delete), "Spaltenkonfiguration löschen", AddressOf Menu_Clicked)
 
         End Sub
 

@@ -174,9 +174,9 @@ Namespace DevEx
                         ' Guid values are formatted with FormatGUID_Std. A null value becomes an
                         ' empty string before formatting.
                         If DevSpaltentyp(GridHitinfo.Column.FieldName) Is GetType(System.Guid) Then
-                            _LastContextMenuValue = FormatGUID_Std(NZ(rawValue, "").ToString)
+                            _LastContextMenuValue = clsFunctions.FormatGUID_Std(clsFunctions.NZ(rawValue, "").ToString)
                         Else
-                            _LastContextMenuValue = NZ(rawValue, "").ToString
+                            _LastContextMenuValue = clsFunctions.NZ(rawValue, "").ToString
                         End If
                     End If
                 End If
@@ -253,7 +253,7 @@ Namespace DevEx
             ' The callbacks let the ZelleFormatieren handler read other cells of the same row by
             ' field name without the whole row being copied up front.
             zf = New ZellFormatEventArgs(e.Column.FieldName, e.Column.ColumnType, False, Function(ByVal X As String) As Object
-                                                                                            Return ZellInhalt(nr, X)
+                                                                                            Return DevFeldwertAusQuelle(nr, X)
                                                                                         End Function, Function() As Integer
                                                                                                           Return nr
                                                                                                       End Function)
@@ -292,7 +292,7 @@ Namespace DevEx
             ' Byte() columns never show text, only the image.
             decideImageOnly = (e.Column.ColumnType Is GetType(Byte()))
             displayText = e.DisplayText
-            If zf.AnzeigewertGesetzt Then displayText = NZ(zf.Anzeigewert, "").ToString
+            If zf.AnzeigewertGesetzt Then displayText = clsFunctions.NZ(zf.Anzeigewert, "").ToString
             noDisplayText = decideImageOnly OrElse String.IsNullOrEmpty(displayText)
             imageOnly = decideImageOnly
             ' A fixed-width column without text is drawn image-only (centered) when it is no wider
@@ -309,7 +309,7 @@ Namespace DevEx
 
             ' Clipping keeps the image and text inside the cell bounds. The clip is always
             ' restored in Finally.
-            Dim layer As DevExpress.Utils.Drawing.GraphicsClipState = e.Cache.SaveAndSetClip(e.Bounds, True)   ' Clipping für Malen ohne Kollisionen
+            Dim layer = e.Cache.SaveAndSetClip(e.Bounds, True)   ' Clipping für Malen ohne Kollisionen
             Try
                 ' bisherigen Hintergrund löschen
                 e.Appearance.DrawBackground(e.Cache, e.Bounds)

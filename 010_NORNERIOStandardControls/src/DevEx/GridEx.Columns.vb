@@ -16,7 +16,6 @@ Namespace DevEx
 
 
     Partial Public Class GridEx
-        Inherits NORNERIO.Standard.Controls.ctlBase
         Implements ISupportInitialize
 
 

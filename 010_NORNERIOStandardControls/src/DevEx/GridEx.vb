@@ -108,27 +108,6 @@ Partial Public Class GridEx
   ' Geordnete Liste der Spalten
   Private _SortedColumns As List(Of String)
 
-  ' Zeilenstil
-  Public Enum eListItemFont
-    ''' <summary>
-    ''' ListFont is 0, so an eListItemFont field that was never assigned reads as ListFont.
-    ''' </summary>
-    ListFont = 0
-    MicrosoftSansSerif = 1
-    LucidaSansUnicode = 2
-    Tahoma = 3
-  End Enum
-
-  Public Enum eListItemSize
-    ''' <summary>
-    ''' Members start at 1. An eListItemSize field that was never assigned holds 0, which matches
-    ''' none of them. Keep this in mind when testing for an unset size.
-    ''' </summary>
-    Mini = 1
-    Small = 2
-    Big = 3
-    Large = 4
-  End Enum
 
   ' Zeilenstil in Instanz vorgeben
   Private _ListItemFont As eListItemFont
@@ -182,7 +161,6 @@ Partial Public Class GridEx
   Private ReadOnly _AusdruecklicheBreiten As Dictionary(Of String, Integer)
 
   Private Const cAutomatischMaxZeilen As Integer = 1000
-  Private Property AutomatischeSpaltenbreiten As Boolean
 
   Private _BildlaufWaagerecht As eBildlauf
   Private _BildlaufSenkrecht As eBildlauf
@@ -341,102 +319,42 @@ Partial Public Class GridEx
     AddToQueryFixed
   End Enum
 
-  ''' <summary>
-  ''' Sollen alle Datenbank-, oder nur die vorgegebenen Spalten gezeigt werden
-  ''' </summary>
-  Public Enum eFilterBarModus
-    ''' <summary>
-    ''' Alle is the first member with value 0, so an unassigned FilterBarModus reads as Alle.
-    ''' </summary>
-    Alle
-    Vorgabe
-  End Enum
-
-  Public Property FilterBarModus As eFilterBarModus
-
-  Public Property IsUseInternColumnRemove As Boolean
-
-  Public Property IsUseInternColumnSelection As Boolean
 
 
-  Public Property AllowUserResizeRows As Boolean
+
+
+
   Private _AllowUserResizeColumns As Boolean
 
   Private _AllowUserFilterColumns As Boolean
 
-  ''' <summary>
-  ''' Sollen Spaltenpositionen veraendert werden koennen
-  ''' </summary>
-  Public Property AllowUserEditColumnPositions As Boolean
 
 
-  Public Property MaxRowsFilterBar As Integer
-  Public Property ColumnMinWidth As Integer
 
-  Public Property IsSetVisibleColumns As Boolean
-  Public Property IsSetColumnsPosition As Boolean
-  Public Property IsSetColumnsWidth As Boolean
-  Public Property IsSetColumnsCaptions As Boolean
 
   Private _ColumnCaptions As Dictionary(Of String, String)
 
   Private _IsUseGridLines As Boolean
-  Public Property IsUseAutoColumnWidths As Boolean
 
-  ''' <summary>
-  ''' Sollen die Item-Infos angezeigt werden
-  ''' </summary>
-  Public Property IsToolTipVisible As Boolean
 
-  ''' <summary>
-  ''' Liste der Spaltennamen (Datenbank), die immer angezeigt werden sollen
-  ''' </summary>
-  Public Property AllwaysVisibleColumns As List(Of String)
 
-  ''' <summary>
-  ''' Liste der vorgegebenen Spalten, die nicht verwendet werden sollen
-  ''' </summary>
-  Public Property ExcludeColumns As List(Of String)
 
-  Public Property AlternatingRowColor As Color
-  Public Property SelectionBackColor As Color
 
-  ''' <summary>
-  ''' Vorgabe der Schriftfarbe für den markierten Text
-  ''' </summary>
-  Public Property SelectionTextColor As Color
 
-  ''' <summary>
-  ''' Vorgabe der Schriftfarbe
-  ''' </summary>
-  Public Property TextColor As Color
 
-  ''' <summary>
-  ''' Vorgabe der Schriftfarbe für den Kopf
-  ''' </summary>
-  Public Property HeaderTextColor As Color
 
-  Public Property AppTitle As String
-  Public Property RegistryType As String
 
-  Public Property InternContextmenuOnHeaders_ShowColumnSchema As Boolean
-  Public Property InternContextmenuOnHeaders_ShowEnableFilterBar As Boolean
-  Public Property InternContextmenuOnHeaders_ShowRemoveColumn As Boolean
-  Public Property InternContextmenuOnHeaders_ShowRenameColumn As Boolean
-  Public Property InternContextmenuOnHeaders_ShowColumnSelector As Boolean
-  Public Property InternContextmenuOnHeaders_ShowSetColumnWidths As Boolean
 
-  Public Property InternContextmenuOnHeaders_Enabled As Boolean
 
   ''' <summary>
   ''' Shared default for every GridEx in the process. Changing it at run time affects all grids that
   ''' read it afterwards, not only this one.
   ''' </summary>
-  Public Shared Property VorgabeListItemSize As eListItemSize = eListItemSize.Small
+  Private Shared _VorgabeListItemSize As eListItemSize = eListItemSize.Small
   ''' <summary>
   ''' Shared like VorgabeListItemSize, so it has the same reach across all instances.
   ''' </summary>
-  Public Shared Property VorgabeListItemFont As eListItemFont = eListItemFont.MicrosoftSansSerif
+  Private Shared _VorgabeListItemFont As eListItemFont = eListItemFont.MicrosoftSansSerif
 
 #End Region
 

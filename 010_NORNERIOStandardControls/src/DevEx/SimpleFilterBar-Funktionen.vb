@@ -346,7 +346,7 @@ Namespace DevEx
           Select Case DBMS
             ' dBase and SQLite compare with UPPER on both sides to ignore case. Other systems use
             ' their own LIKE collation.
-            Case eDBMS.dBase, eDBMS.SQLite ' dBase: Natives SQL zuläßt -> Groß/Kleinschreibung
+            Case eDBMS.eDBase, eDBMS.eSQLite ' dBase: Natives SQL zuläßt -> Groß/Kleinschreibung
               Return "UPPER(" & GetWhereClauseColumnName(oColumn.ColumnName, True) & ") LIKE UPPER(" & LikeMuster(sTextSQL) & ")"
 
             Case Else
@@ -447,7 +447,7 @@ Namespace DevEx
 
     ' OLEDB writes true as -1, the other systems as 1.
     Select Case _DBMS
-      Case eDBMS.OLEDB
+      Case eDBMS.eAccess
         If WertBoolean = True Then
           Return -1
         Else
@@ -499,7 +499,7 @@ Namespace DevEx
         sValue = sValue.Replace("'", "")
 
         Select Case oDBMS
-          Case eDBMS.OLEDB
+          Case eDBMS.eAccess
             ' OLEDB benötigt das Guid-Format in geschweiften Klammern ohne Hochkommata.
             sValue = "{" & sValue & "}"
 

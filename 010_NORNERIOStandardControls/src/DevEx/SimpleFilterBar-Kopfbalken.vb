@@ -31,7 +31,7 @@ Namespace DevEx
       oButton.Visible = False
     End If
 
-    oButton = Kopfschaltflaechen.Anlegen(Me.Root, ImageClass.GetImage(eIcons16.wildcard), "Platzhaltermodus festlegen", cKnopfWildcard)
+    oButton = Kopfschaltflaechen.Anlegen(Me.Root, ImageClass.GetImage(eIcons16.Filter), "Platzhaltermodus festlegen", cKnopfWildcard)
     ' Follows the current AllowChangeWildCardModus. Its setter updates the button later.
     If oButton IsNot Nothing Then oButton.Visible = _AllowChangeWildCardModus
   End Sub

@@ -176,16 +176,16 @@ Partial Public Class frmColumnSelection
 
         If iVorgabe >= 32 Then
             ' 32 Pixel Symbole verwenden.
-            Me.cmdON.ImageOptions.Image = oRes.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons32.erledigt)
-            Me.cmdOFF.ImageOptions.Image = oRes.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons32.durchstreichen)
+            Me.cmdON.ImageOptions.Image = oRes.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons32.Check)
+            Me.cmdOFF.ImageOptions.Image = oRes.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons32.Cancel)
         ElseIf iVorgabe > 16 Then
             ' 32er Symbole in der benötigten Größe skalieren.
-            Me.cmdON.ImageOptions.Image = oRes.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons32.erledigt, iVorgabe, iVorgabe)
-            Me.cmdOFF.ImageOptions.Image = oRes.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons32.durchstreichen, iVorgabe, iVorgabe)
+            Me.cmdON.ImageOptions.Image = oRes.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons32.Check, iVorgabe, iVorgabe)
+            Me.cmdOFF.ImageOptions.Image = oRes.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons32.Cancel, iVorgabe, iVorgabe)
         Else
             ' 16er Symbole.
-            Me.cmdON.ImageOptions.Image = oRes.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.okay)
-            Me.cmdOFF.ImageOptions.Image = oRes.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.nichtlöschen)
+            Me.cmdON.ImageOptions.Image = oRes.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Check)
+            Me.cmdOFF.ImageOptions.Image = oRes.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Cancel)
         End If
     End Sub
 
@@ -342,7 +342,7 @@ Partial Public Class frmColumnSelection
             ' The old data goes before the filter is reset. The filter change fires
             ' FilterAnwenden, which then runs on an empty grid, and no filter is carried over to
             ' the next table.
-            Me.DataGridView.SetDataSource(Nothing, False, False)
+            Me.DataGridView.SetDataSource(CType(Nothing, DataTable), False, False)
             Me.txtFilter.EditValue = Nothing
 
             .Columns.Add("Sichtbar", GetType(Boolean))

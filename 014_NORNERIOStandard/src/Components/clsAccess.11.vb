@@ -378,6 +378,7 @@ Partial Public Class clsAccess
                     Catch ex As Exception
                         If Not ex.Message.Contains("Deadlocksituation") Then
                             ex.Data.Add("Query", str)
+                            _LastQueryError = ex
                             Throw (ex)
                         End If
 

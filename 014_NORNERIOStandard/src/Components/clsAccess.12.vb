@@ -78,6 +78,7 @@ Namespace Components
                         Catch ex As Exception
                             If ex.Message.Contains("Deadlocksituation") = False Then
                                 ex.Data.Add("Query", strSQL)
+                                _LastQueryError = ex
                                 Throw ex
                             End If
                         End Try
@@ -265,6 +266,7 @@ Namespace Components
                     Result = cmd.ExecuteScalar
                 Catch ex As Exception
                     ex.Data.Add("Query", strSQL)
+                    _LastQueryError = ex
                     Throw ex
                 End Try
                 If Not cmd Is Nothing Then cmd.Dispose() : cmd = Nothing
@@ -298,6 +300,7 @@ Namespace Components
                         Catch ex As Exception
                             If ex.Message.Contains("Deadlocksituation") = False Then
                                 ex.Data.Add("Query", strSQL)
+                                _LastQueryError = ex
                                 Throw ex
                             End If
                         End Try
@@ -323,6 +326,7 @@ Namespace Components
                     Result = cmd.ExecuteScalar
                 Catch ex As Exception
                     ex.Data.Add("Query", strSQL)
+                    _LastQueryError = ex
                     Throw ex
                 End Try
                 If Not cmd Is Nothing Then cmd.Dispose() : cmd = Nothing
@@ -342,6 +346,7 @@ Namespace Components
                     Result = cmd.ExecuteScalar
                 Catch ex As Exception
                     ex.Data.Add("Query", strSQL)
+                    _LastQueryError = ex
                     Throw ex
                 End Try
                 If Not cmd Is Nothing Then cmd.Dispose() : cmd = Nothing
@@ -365,6 +370,7 @@ Namespace Components
                     Result = cmd.ExecuteScalar
                 Catch ex As Exception
                     ex.Data.Add("Query", strSQL)
+                    _LastQueryError = ex
                     Throw ex
                 End Try
                 If Not cmd Is Nothing Then cmd.Dispose() : cmd = Nothing
@@ -390,6 +396,7 @@ Namespace Components
                         Result = cmd.ExecuteScalar
                     Catch ex As Exception
                         ex.Data.Add("Query", strSQL)
+                        _LastQueryError = ex
                         Select Case ex.[GetType]().Name.Trim().ToLower
                             Case "NpgsqlOperationInProgressException".ToLower
                             Case Else
@@ -419,6 +426,7 @@ Namespace Components
                     Result = cmd.ExecuteScalar
                 Catch ex As Exception
                     ex.Data.Add("Query", strSQL)
+                    _LastQueryError = ex
                     Throw ex
                 End Try
                 If Not cmd Is Nothing Then cmd.Dispose() : cmd = Nothing

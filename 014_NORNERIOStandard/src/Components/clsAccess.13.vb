@@ -42,6 +42,7 @@ Partial Public Class clsAccess
                 nRet = uCommand.ExecuteNonQuery()
             Catch ex As System.Exception
                 ex.Data.Add("Query", sSQL)
+                _LastQueryError = ex
                 Throw ex
             End Try
             uCommand?.Dispose()
@@ -73,6 +74,7 @@ Partial Public Class clsAccess
                         If ex.Message.Contains("Deadlocksituation") Then
                         Else
                             ex.Data.Add("Query", sSQL)
+                            _LastQueryError = ex
                             Throw ex
                         End If
                     End Try
@@ -96,6 +98,7 @@ Partial Public Class clsAccess
                 nRet = uCommand.ExecuteNonQuery()
             Catch ex As System.Exception
                 ex.Data.Add("Query", sSQL)
+                _LastQueryError = ex
                 Throw ex
             End Try
             uCommand?.Dispose()
@@ -124,6 +127,7 @@ Partial Public Class clsAccess
                     Return -1
                 Else
                     ex.Data.Add("Query", sSQL)
+                    _LastQueryError = ex
                     Throw ex
                 End If
             End Try
@@ -147,6 +151,7 @@ Partial Public Class clsAccess
                     Return -1
                 Else
                     ex.Data.Add("Query", sSQL)
+                    _LastQueryError = ex
                     Throw ex
                 End If
             End Try
@@ -169,6 +174,7 @@ Partial Public Class clsAccess
                 nRet = uCommand.ExecuteNonQuery()
             Catch ex As System.Exception
                 ex.Data.Add("Query", sSQL)
+                _LastQueryError = ex
                 Throw ex
             End Try
             uCommand?.Dispose()
@@ -194,6 +200,7 @@ Partial Public Class clsAccess
                     nRet = uCommand.ExecuteNonQuery()
                 Catch ex As System.Exception
                     ex.Data.Add("Query", sSQL)
+                    _LastQueryError = ex
                     ' Any message containing "does not exist", in any case, returns -1 as well as
                     ' the 42P01 prefix. The Finally block still disposes the command.
                     If ex.Message.ToUpper.StartsWith("42P01") OrElse ex.Message.ToLower.Contains("does not exist") Then Return -1
@@ -246,6 +253,7 @@ Partial Public Class clsAccess
                 cResult = uCommand.ExecuteScalar
             Catch ex As System.Exception
                 ex.Data.Add("Query", sSQL)
+                _LastQueryError = ex
                 Throw ex
             End Try
             uCommand?.Dispose()
@@ -271,6 +279,7 @@ Partial Public Class clsAccess
                         If ex.Message.Contains("Deadlocksituation") Then
                         Else
                             ex.Data.Add("Query", sSQL)
+                            _LastQueryError = ex
                             Throw ex
                         End If
                     End Try
@@ -293,6 +302,7 @@ Partial Public Class clsAccess
                 cResult = CType(uCommand.ExecuteScalar(), Object)
             Catch ex As System.Exception
                 ex.Data.Add("Query", sSQL)
+                _LastQueryError = ex
                 Throw ex
             End Try
             uCommand?.Dispose()
@@ -310,6 +320,7 @@ Partial Public Class clsAccess
                 cResult = CType(uCommand.ExecuteScalar(), Object)
             Catch ex As System.Exception
                 ex.Data.Add("Query", sSQL)
+                _LastQueryError = ex
                 Throw ex
             End Try
             uCommand?.Dispose()
@@ -331,6 +342,7 @@ Partial Public Class clsAccess
                 cResult = uCommand.ExecuteScalar
             Catch ex As System.Exception
                 ex.Data.Add("Query", sSQL)
+                _LastQueryError = ex
                 Throw ex
             End Try
             uCommand?.Dispose()
@@ -384,6 +396,7 @@ Partial Public Class clsAccess
                 cResult = CType(uCommand.ExecuteScalar(), Object)
             Catch ex As System.Exception
                 ex.Data.Add("Query", sSQL)
+                _LastQueryError = ex
                 Throw ex
             End Try
             uCommand?.Dispose()

@@ -53,6 +53,7 @@ Namespace Components
        End If
       Catch ex As Exception
        ex.Data.Add("Query", sSQL)
+       _LastQueryError = ex
        Throw ex
       End Try
       nTicksE = Now.Ticks
@@ -100,6 +101,7 @@ Namespace Components
         If ex.Message.Contains("Deadlocksituation") Then
         Else
          ex.Data.Add("Query", sSQL)
+         _LastQueryError = ex
          Throw ex
         End If
        End Try
@@ -134,6 +136,7 @@ Namespace Components
        End If
       Catch ex As Exception
        ex.Data.Add("Query", sSQL)
+       _LastQueryError = ex
        Throw ex
       End Try
       nTicksE = Now.Ticks
@@ -170,6 +173,7 @@ Namespace Components
      End If
     Catch ex As Exception
      ex.Data.Add("Query", sSQL)
+     _LastQueryError = ex
      Throw ex
     End Try
     nTicksE = Now.Ticks
@@ -207,6 +211,7 @@ Namespace Components
      End If
     Catch ex As Exception
      ex.Data.Add("Query", sSQL)
+     _LastQueryError = ex
      Throw ex
     End Try
     nTicksE = Now.Ticks
@@ -244,6 +249,7 @@ Namespace Components
      End If
     Catch ex As Exception
      ex.Data.Add("Query", sSQL)
+     _LastQueryError = ex
      Throw ex
     End Try
     nTicksE = Now.Ticks
@@ -283,6 +289,7 @@ Namespace Components
        ' still recorded, and the dataset may have no tables.
        If Not ex.Message.ToLower().StartsWith("A command is already in progress".ToLower()) Then
         ex.Data.Add("Query", sSQL)
+        _LastQueryError = ex
         Throw ex
        Else
        End If
@@ -342,6 +349,7 @@ Namespace Components
        End If
       Catch ex As Exception
        ex.Data.Add("Query", sSQL)
+       _LastQueryError = ex
        Throw ex
       End Try
 

@@ -352,7 +352,7 @@ Public Class clsDataGridView
         Try
 
             Dim tmp() As String = FilterText.Split("|")
-            For Each filter In tmp
+            For Each filter As String In tmp
                 ' Case-insensitive search that returns the first matching filter in its stored
                 ' spelling, or "" if none matches.
                 If filter.Trim.ToUpper.Contains("[" & Field.Trim.ToUpper & "]") Then Return filter

@@ -215,7 +215,7 @@ Public Class clsEtiketten
 
             ' The cell is filled white before the text is drawn, so the text lands on top.
             ' Swapping these two calls would hide the text.
-            PDFx.DrawRect(rx, ry, Width, Height, Color.White)
+            PDFx.DrawRect(rx, ry, Width, Height, Color.White, 0, Color.White)
 
             PDFx.DrawText(TextX, f, FontColor, x, y)
 

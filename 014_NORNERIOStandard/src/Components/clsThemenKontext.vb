@@ -191,7 +191,7 @@ Namespace Components
                         ' number for each icon as the TaskDialog icon enum.
                         .Symbol = CType(Dialog.MainIcon, Controls.DevEx.eTaskDialogSymbol)
                         .Inhalt = Dialog.Content
-                        .Schaltflaechen = Dialog.CommonButtons
+                        .Schaltflaechen = CType(Dialog.CommonButtons, Controls.DevEx.eTaskDialogSchaltflaechen)
                         .ErweiterteInformation = Dialog.ExpandedInformation
                         .Breite = CInt(Dialog.Width)
                         .Fusstext = Dialog.Footer

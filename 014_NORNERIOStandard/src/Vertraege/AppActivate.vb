@@ -31,70 +31,70 @@ Namespace Vertraege
              New BaseClasses.clsSoapOperation() {
                 New BaseClasses.clsSoapOperation(
                     Name:="ImportLicenseData",
-                    Rückgabedatentyp:=GetType(String),
+                    ErgebnisTyp:=GetType(String),
                      New BaseClasses.clsSoapParameter() {
                         New BaseClasses.clsSoapParameter(
-                            ParameterName:="GUID_License",
-                            Parametdatentyp:=GetType(String)),
+                            Name:="GUID_License",
+                            Typ:=GetType(String)),
                         New BaseClasses.clsSoapParameter(
-                            ParameterName:="DBHost",
-                            Parametdatentyp:=GetType(String)),
+                            Name:="DBHost",
+                            Typ:=GetType(String)),
                         New BaseClasses.clsSoapParameter(
-                            ParameterName:="DBDataBase",
-                            Parametdatentyp:=GetType(String)),
+                            Name:="DBDataBase",
+                            Typ:=GetType(String)),
                         New BaseClasses.clsSoapParameter(
-                            ParameterName:="DBInstance",
-                            Parametdatentyp:=GetType(String)),
+                            Name:="DBInstance",
+                            Typ:=GetType(String)),
                         New BaseClasses.clsSoapParameter(
-                            ParameterName:="DBCheckSumme",
-                            Parametdatentyp:=GetType(String)),
+                            Name:="DBCheckSumme",
+                            Typ:=GetType(String)),
                         New BaseClasses.clsSoapParameter(
-                            ParameterName:="DBCheckSummeCluster",
-                            Parametdatentyp:=GetType(String))
+                            Name:="DBCheckSummeCluster",
+                            Typ:=GetType(String))
                         }
                         ),
                 New BaseClasses.clsSoapOperation(
                     Name:="GetLicenseData",
-                    Rückgabedatentyp:=GetType(String),
+                    ErgebnisTyp:=GetType(String),
                       New BaseClasses.clsSoapParameter() {
                         New BaseClasses.clsSoapParameter(
-                            ParameterName:="GUID_License",
-                            Parametdatentyp:=GetType(String))
+                            Name:="GUID_License",
+                            Typ:=GetType(String))
                         }
                         ),
                 New BaseClasses.clsSoapOperation(
                     Name:="AppActivateEx",
-                    Rückgabedatentyp:=GetType(Boolean),
-                    Parameter:=New BaseClasses.clsSoapParameter() {
-                        New BaseClasses.clsSoapParameter(ParameterName:="CDKey", Parametdatentyp:=GetType(String)),
-                        New BaseClasses.clsSoapParameter(ParameterName:="Vorname", Parametdatentyp:=GetType(String)),
-                        New BaseClasses.clsSoapParameter(ParameterName:="Nachname", Parametdatentyp:=GetType(String)),
-                        New BaseClasses.clsSoapParameter(ParameterName:="Organisation", Parametdatentyp:=GetType(String)),
-                        New BaseClasses.clsSoapParameter(ParameterName:="AppID", Parametdatentyp:=GetType(Integer)),
-                        New BaseClasses.clsSoapParameter(ParameterName:="IPAdresse", Parametdatentyp:=GetType(String)),
-                        New BaseClasses.clsSoapParameter(ParameterName:="Hostname", Parametdatentyp:=GetType(String)),
-                        New BaseClasses.clsSoapParameter(ParameterName:="MaschineCode", Parametdatentyp:=GetType(String)),
-                        New BaseClasses.clsSoapParameter(ParameterName:="MACAdresse", Parametdatentyp:=GetType(String)),
-                        New BaseClasses.clsSoapParameter(ParameterName:="CPUID", Parametdatentyp:=GetType(String)),
-                        New BaseClasses.clsSoapParameter(ParameterName:="Domain", Parametdatentyp:=GetType(String)),
-                        New BaseClasses.clsSoapParameter(ParameterName:="UserName", Parametdatentyp:=GetType(String)),
-                        New BaseClasses.clsSoapParameter(ParameterName:="MachineName", Parametdatentyp:=GetType(String))
+                    ErgebnisTyp:=GetType(Boolean),
+                    New BaseClasses.clsSoapParameter() {
+                        New BaseClasses.clsSoapParameter(Name:="CDKey", Typ:=GetType(String)),
+                        New BaseClasses.clsSoapParameter(Name:="Vorname", Typ:=GetType(String)),
+                        New BaseClasses.clsSoapParameter(Name:="Nachname", Typ:=GetType(String)),
+                        New BaseClasses.clsSoapParameter(Name:="Organisation", Typ:=GetType(String)),
+                        New BaseClasses.clsSoapParameter(Name:="AppID", Typ:=GetType(Integer)),
+                        New BaseClasses.clsSoapParameter(Name:="IPAdresse", Typ:=GetType(String)),
+                        New BaseClasses.clsSoapParameter(Name:="Hostname", Typ:=GetType(String)),
+                        New BaseClasses.clsSoapParameter(Name:="MaschineCode", Typ:=GetType(String)),
+                        New BaseClasses.clsSoapParameter(Name:="MACAdresse", Typ:=GetType(String)),
+                        New BaseClasses.clsSoapParameter(Name:="CPUID", Typ:=GetType(String)),
+                        New BaseClasses.clsSoapParameter(Name:="Domain", Typ:=GetType(String)),
+                        New BaseClasses.clsSoapParameter(Name:="UserName", Typ:=GetType(String)),
+                        New BaseClasses.clsSoapParameter(Name:="MachineName", Typ:=GetType(String))
                         }
                         ),
                 New BaseClasses.clsSoapOperation(
                     Name:="AppActivate",
-                    Rückgabedatentyp:=GetType(Boolean),
+                    ErgebnisTyp:=GetType(Boolean),
                      New BaseClasses.clsSoapParameter() {
-                        New BaseClasses.clsSoapParameter(ParameterName:="CDKey", Parametdatentyp:=GetType(String)),
-                        New BaseClasses.clsSoapParameter(ParameterName:="Vorname", Parametdatentyp:=GetType(String)),
-                        New BaseClasses.clsSoapParameter(ParameterName:="Nachname", Parametdatentyp:=GetType(String)),
-                        New BaseClasses.clsSoapParameter(ParameterName:="Organisation", Parametdatentyp:=GetType(String)),
-                        New BaseClasses.clsSoapParameter(ParameterName:="AppID", Parametdatentyp:=GetType(Integer)),
-                        New BaseClasses.clsSoapParameter(ParameterName:="IPAdresse", Parametdatentyp:=GetType(String)),
-                        New BaseClasses.clsSoapParameter(ParameterName:="Hostname", Parametdatentyp:=GetType(String)),
-                        New BaseClasses.clsSoapParameter(ParameterName:="MaschineCode", Parametdatentyp:=GetType(String)),
-                        New BaseClasses.clsSoapParameter(ParameterName:="MACAdresse", Parametdatentyp:=GetType(String)),
-                        New BaseClasses.clsSoapParameter(ParameterName:="CPUID", Parametdatentyp:=GetType(String))
+                        New BaseClasses.clsSoapParameter(Name:="CDKey", Typ:=GetType(String)),
+                        New BaseClasses.clsSoapParameter(Name:="Vorname", Typ:=GetType(String)),
+                        New BaseClasses.clsSoapParameter(Name:="Nachname", Typ:=GetType(String)),
+                        New BaseClasses.clsSoapParameter(Name:="Organisation", Typ:=GetType(String)),
+                        New BaseClasses.clsSoapParameter(Name:="AppID", Typ:=GetType(Integer)),
+                        New BaseClasses.clsSoapParameter(Name:="IPAdresse", Typ:=GetType(String)),
+                        New BaseClasses.clsSoapParameter(Name:="Hostname", Typ:=GetType(String)),
+                        New BaseClasses.clsSoapParameter(Name:="MaschineCode", Typ:=GetType(String)),
+                        New BaseClasses.clsSoapParameter(Name:="MACAdresse", Typ:=GetType(String)),
+                        New BaseClasses.clsSoapParameter(Name:="CPUID", Typ:=GetType(String))
                         }
                         )
             })

@@ -178,9 +178,9 @@ Public Class frmCreateSupport
             txtZeit.Enabled = False
 
             FileList.Enabled = False
-            cmdFileAdd.Enabled = ButtonEnabled.False
-            cmdFileClear.Enabled = ButtonEnabled.False
-            cmdFileDelete.Enabled = ButtonEnabled.False
+            cmdFileAdd.Enabled = ComponentFactory.Krypton.Toolkit.ButtonEnabled.False
+            cmdFileClear.Enabled = ComponentFactory.Krypton.Toolkit.ButtonEnabled.False
+            cmdFileDelete.Enabled = ComponentFactory.Krypton.Toolkit.ButtonEnabled.False
 
             Me.Text = "Hilfe anfordern - Anfrage wird verarbeitet... Bitte warten..."
             ' This repaints the disabled controls and the new title before the blocking service
@@ -271,9 +271,9 @@ Public Class frmCreateSupport
             txtZeit.Enabled = True
 
             FileList.Enabled = True
-            cmdFileAdd.Enabled = ButtonEnabled.True
-            cmdFileClear.Enabled = ButtonEnabled.True
-            cmdFileDelete.Enabled = ButtonEnabled.True
+            cmdFileAdd.Enabled = ComponentFactory.Krypton.Toolkit.ButtonEnabled.True
+            cmdFileClear.Enabled = ComponentFactory.Krypton.Toolkit.ButtonEnabled.True
+            cmdFileDelete.Enabled = ComponentFactory.Krypton.Toolkit.ButtonEnabled.True
 
             Me.Text = "Hilfe anfordern"
             Application.DoEvents()
@@ -347,8 +347,8 @@ Public Class frmCreateSupport
             FileList.IsShowColumnHeader = False
             FileList.MaxFileSize = cMaxAttachmentSize
 
-            cmdFileAdd.Image = oRessource.GetImage(eIcons16.mis_PaperClip)
-            cmdFileDelete.Image = oRessource.GetImage(eIcons16.mis_Minus)
+            cmdFileAdd.Image = oRessource.GetImage(eIcons16.Add_Green)
+            cmdFileDelete.Image = oRessource.GetImage(eIcons16.Minus)
         Catch ex As Exception
         Finally
             Me.UseWaitCursor = False
@@ -378,7 +378,7 @@ Public Class frmCreateSupport
                     ' The loop stops at the first file that hits the size limit. Files after it in
                     ' the selection are not added.
                     Select Case FileList.AddFile(sFile)
-                        Case NORNERIO.Standard.Controls.FileList.eAddFileResult.MaxFileSizeReached
+                        Case NORNERIO.Standard.Controls.FileList.eAddFileResult.FileSizeReached
                             MessageBox.Show("Die maximale Dateigröße für die Anlagen wurde erreicht.", AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                             Exit Sub
                     End Select

@@ -60,10 +60,10 @@ Public Class frmShowMsg
         Select Case _MessageIcon
             Case eIcon.Info
                 SplitterMain.Panel1Collapsed = False
-                picIcon.Image = clsRE.GetImage(eIcons.Flag_Blue, 64, 64)
+                picIcon.Image = clsRE.GetImage(eIcons.information, 64, 64)
             Case eIcon.Warning
                 SplitterMain.Panel1Collapsed = False
-                picIcon.Image = clsRE.GetImage(eIcons.Flag_Red, 64, 64)
+                picIcon.Image = clsRE.GetImage(eIcons.Warning, 64, 64)
 
             Case Else
                 SplitterMain.Panel1Collapsed = True

@@ -10,7 +10,7 @@ Public Class frmShowTable
         Dim objRessource As New NORNERIO.Standard.RessourcenFiles.clsRessourcen
         ' Runs after InitializeComponent so these icons replace the placeholder image the designer
         ' assigns to both export buttons.
-        cmdExportExcel.Image = objRessource.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Excel)
+        cmdExportExcel.Image = objRessource.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Excel_xlsx)
         cmdExportXML.Image = objRessource.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.XML)
 
     End Sub

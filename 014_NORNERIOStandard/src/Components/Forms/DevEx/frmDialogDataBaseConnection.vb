@@ -117,7 +117,7 @@ Public Class frmDialogDataBaseConnection
 #Region "Private Prozeduren"
     Private Sub SetzeSymbol()
         Dim res As New NORNERIO.Standard.RessourcenFiles.clsRessourcen
-        Me.Icon = res.GetIcon(NORNERIO.Standard.RessourcenFiles.eIcons16.StandardApplication_Connection)
+        Me.Icon = res.GetIcon(NORNERIO.Standard.RessourcenFiles.eIcons16.Server_Client)
     End Sub
 #End Region
 

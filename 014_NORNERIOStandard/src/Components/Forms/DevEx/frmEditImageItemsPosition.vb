@@ -285,12 +285,12 @@ Public Class frmEditImageItemsPosition
             For Each Item As clsImageItemImage In Me._ImageItemsImage
                 If Item IsNot Me._Edit_Item Then
                     '- draw Image
-                    e.Graphics.DrawImage(Item.Image, Item.Position.X, Item.Position.Y, Item.Image.Width * Me.SV, Item.Image.Height * Me.SV)
+                    e.Graphics.DrawImage(Item.Image, Item.Position.X, Item.Position.Y, CInt(Item.Image.Width * Me.SV), CInt(Item.Image.Height * Me.SV))
                     '- draw Rectangle
                     Dim P As New Point(Item.Position.X - 3, Item.Position.Y - 3)
                     e.Graphics.DrawRectangle(Pens.Black, P.X, P.Y, 7, 7)
                 Else
-                    e.Graphics.DrawImage(Item.Image, Me._Edit_Position.X, Me._Edit_Position.Y, Item.Image.Width * Me.SV, Item.Image.Height * Me.SV)
+                    e.Graphics.DrawImage(Item.Image, Me._Edit_Position.X, Me._Edit_Position.Y, CInt(Item.Image.Width * Me.SV), CInt(Item.Image.Height * Me.SV))
                     e.Graphics.DrawRectangle(Pens.Red, New Rectangle(Me._Edit_Position, New Size))
                     Dim P As New Point(Me._Edit_Position.X - 3, Me._Edit_Position.Y - 3)
                     Dim R As New Rectangle(Me._Edit_Position.X, Me._Edit_Position.Y, 7, 7)

@@ -154,7 +154,7 @@ Public Class frmShowLogsSimple
         _Kontextmenue = _Menue.MenueAnlegen(lstItems)
 
         ' Ctrl+C is also handled directly in lstItems_KeyDown.
-        _Menue.EintragAnlegen(_Kontextmenue, cMenu_Kopieren, "Kopieren", ress.GetImage(eIcons16.Kopieren), "Legt die markierten Meldungen in die Zwischenablage.", AddressOf Menu_Clicked).Shortcut = Shortcut.CtrlC
+        _Menue.EintragAnlegen(_Kontextmenue, cMenu_Kopieren, "Kopieren", ress.GetImage(eIcons16.Copy), "Legt die markierten Meldungen in die Zwischenablage.", AddressOf Menu_Clicked).Shortcut = Shortcut.CtrlC
         _Menue.EintragAnlegen(_Kontextmenue, cMenu_AllesKopieren, "Alles kopieren", Nothing, "Legt alle Meldungen in die Zwischenablage.", AddressOf Menu_Clicked)
 
         ' Zeilenhöhe richtig übernehmen

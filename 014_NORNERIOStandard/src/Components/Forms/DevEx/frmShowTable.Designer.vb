@@ -61,7 +61,7 @@ Partial Class frmShowTable
     Me.GridGroupingEx.AppTitle = ""
     Me.GridGroupingEx.BackColor = Drawing.SystemColors.Window
     Me.GridGroupingEx.ColumnMinWidth = 80
-    Me.GridGroupingEx.FilterBarModus = Controls.DevEx.GridEx.eFilterBarModus.WennSichtbar
+    Me.GridGroupingEx.FilterBarModus = NORNERIO.Standard.Controls.DevEx.GridEx.eFilterBarModus.WennSichtbar
     Me.GridGroupingEx.FusszeileSichtbar = True
     Me.GridGroupingEx.InternContextmenuOnHeaders_Enabled = False
     Me.GridGroupingEx.InternContextmenuOnHeaders_ShowColumnSchema = False

@@ -19,9 +19,9 @@ Partial Public Class frmShowTable
     InitializeComponent()
 
     With New clsRessourcen
-      Anlegen(Header, .GetImage(eIcons16.ErrorReport_7582), "Spaltenbreiten anpassen", cKnopfSpaltenbreiten)
-      Anlegen(Header, .GetImage(eIcons16.ExportToExcel_7031), "Tabelle als Excel-Datei exportieren", cKnopfExcel)
-      Anlegen(Header, .GetImage(eIcons16.PreviewXMLFile_7046), "Tabelle als XML-Datei exportieren", cKnopfXML)
+      Anlegen(Header, .GetImage(eIcons16.Table_Width), "Spaltenbreiten anpassen", cKnopfSpaltenbreiten)
+      Anlegen(Header, .GetImage(eIcons16.Excel_xlsx), "Tabelle als Excel-Datei exportieren", cKnopfExcel)
+      Anlegen(Header, .GetImage(eIcons16.XML), "Tabelle als XML-Datei exportieren", cKnopfXML)
 
     End With
   End Sub

@@ -317,7 +317,7 @@ Public Class frmUserManagement
 
         Dim mGrid As GridEx = Me.DataGridView
         With mGrid
-            .BreiteAusfuellen = GridEx.eBreiteAusfuellen.EineSpalte
+            .BreiteAusfuellen = GridEx.eBreiteAusfuellen.BeiEinerSpalte
             .ShowRowHeaders = False
             .ShowColumnHeaders = True
             ' At this point the field still holds its default unless a derived constructor changed

@@ -1,0 +1,1 @@
+<%@ WebHandler Language="VB" Class="NORNERIO.MultiBaseCS.BaseClasses.clsMapService" %>

@@ -1,0 +1,64 @@
+Imports NetTopologySuite.Geometries
+
+''' <summary>
+''' The feature set under its German name: Sachdaten is the attribute table, Hinzufuegen adds a
+''' geometry with a new attribute row.
+''' </summary>
+Partial Public Class Vektorsatz
+    Inherits DotSpatial.Data.FeatureSet
+
+    Public ReadOnly Property Sachdaten As DataTable
+        Get
+            Return DataTable
+        End Get
+    End Property
+
+    Public Function Hinzufuegen(Geometrie As Geometry) As Vektorobjekt
+        Dim oObjekt As New Vektorobjekt(Geometrie)
+        If FeatureType = DotSpatial.Data.FeatureType.Unspecified Then FeatureType = oObjekt.FeatureType
+        Features.Add(oObjekt)
+        Return oObjekt
+    End Function
+
+End Class
+
+''' <summary>
+''' One feature of a Vektorsatz; Datenzeile reads and writes its attribute row by column name.
+''' </summary>
+Partial Public Class Vektorobjekt
+    Inherits DotSpatial.Data.Feature
+
+    Public Sub New(Geometrie As Geometry)
+        MyBase.New(Geometrie)
+    End Sub
+
+    Public Property Datenzeile(Spalte As String) As Object
+        Get
+            Return DataRow(Spalte)
+        End Get
+        Set(value As Object)
+            DataRow(Spalte) = value
+        End Set
+    End Property
+
+End Class
+
+''' <summary>
+''' Geometry kind of a layer; the values are those of DotSpatial.Data.FeatureType.
+''' </summary>
+Public Enum Geometrieart
+    Keine = 0
+    Punkt = 1
+    Linie = 2
+    Flaeche = 3
+    MultiPunkt = 4
+End Enum
+
+Partial Public Class clsProjection
+
+    Public Function ProjectFeatureSet(ByRef oFeatures As Vektorsatz, ByVal EPSGSource As Integer, ByVal EPSGTarget As Integer) As Boolean
+        Dim oSet As DotSpatial.Data.FeatureSet = oFeatures
+        Return ProjectFeatureSet(oSet, EPSGSource, EPSGTarget)
+    End Function
+
+End Class
