@@ -580,4 +580,86 @@ Public Class Part010Tests
         End Using
     End Sub
 
+    ' Job: the list info takes tab-separated lines into its table and saves the shown rows as
+    ' an .xlsx file.
+    <Fact>
+    Public Sub ListInfo_AddItem_SavesRowsAsXlsx()
+        Dim li As New ListInfo
+        li.AddColumn("Art", "Art", ListInfo.eDataTypes.eString, 100, True)
+        li.AddColumn("Anzahl", "Anzahl", ListInfo.eDataTypes.eInteger, 60, True)
+        Assert.True(li.AddItem("Amsel" & vbTab & "3"))
+        Assert.False(li.AddItem("a" & vbTab & "1" & vbTab & "x"))
+        Dim datei = Path.Combine(Path.GetTempPath(), "Part010ListInfo.xlsx")
+        Using f = Auf(li)
+            Assert.True(li.SaveAsXLS(datei))
+        End Using
+        Dim inhalt As String = ""
+        Using z = System.IO.Compression.ZipFile.OpenRead(datei)
+            For Each eintrag In z.Entries.Where(Function(x) x.FullName.Contains("worksheets"))
+                Using r As New StreamReader(eintrag.Open())
+                    inhalt &= r.ReadToEnd()
+                End Using
+            Next
+        End Using
+        Assert.Contains("Amsel", inhalt)
+        Assert.Contains("Anzahl", inhalt)
+    End Sub
+
+    Public Class Vogel
+        <System.ComponentModel.Category("Allgemein")> Public Property Name As String = "Amsel"
+        <System.ComponentModel.Category("Zahlen")> Public Property Anzahl As Integer = 3
+    End Class
+
+    ' Job: the property grid shows an object's properties as rows by category, and a value
+    ' edited in the grid is written back to the object.
+    <Fact>
+    Public Sub PropertyGrid_SelectedObject_ShowsAndWritesBack()
+        Dim v As New Vogel
+        Dim pg As New DevEx.PropertyGrid With {.Size = New System.Drawing.Size(300, 200)}
+        Using f = Auf(pg)
+            pg.SelectedObject = v
+            Application.DoEvents()
+            Assert.Contains("Allgemein", pg.CategoryNames)
+            Dim zeile = pg.FindRow("Name")
+            Assert.Equal("Amsel", pg.GetRowValue(zeile))
+            Dim g = DirectCast(pg, DataGridView).Rows.Cast(Of DataGridViewRow).First(Function(x) x.Tag Is zeile)
+            g.Cells(1).Value = "Star"
+            Application.DoEvents()
+            Assert.Equal("Star", v.Name)
+        End Using
+    End Sub
+
+    ' Fault: the Values setter filled the catalog before the server name, and the server change
+    ' cleared it again; a catalog handed in with Values now stays.
+    <Fact>
+    Public Sub DataBaseConnectionDialog_ValuesKeepsCatalog()
+        Dim d As New DataBaseConnectionDialog
+        Using f = Auf(d)
+            d.Values = New DataBaseConnectionProperties With {.ServerName = "localhost", .InitialCatalog = "mbcs_test",
+                .IntegratedSecurity = False, .UserID = "postgres"}
+            Assert.Equal("mbcs_test", d.Values.InitialCatalog)
+        End Using
+    End Sub
+
+    ' Job: the file list takes files up to the size limit and refuses one that would pass it
+    ' or is already listed.
+    <Fact>
+    Public Sub FileList_AddFile_KeepsSizeLimit()
+        Dim a = Path.GetTempFileName(), b = Path.GetTempFileName()
+        Try
+            File.WriteAllBytes(a, New Byte(599) {})
+            File.WriteAllBytes(b, New Byte(599) {})
+            Dim liste As New DevEx.FileList With {.MaxFileSize = 1000}
+            Using f = Auf(liste)
+                Assert.Equal(DevEx.FileList.eAddFileResult.OK, liste.AddFile(a))
+                Assert.Equal(DevEx.FileList.eAddFileResult.FileSizeReached, liste.AddFile(b))
+                Assert.Equal(600L, liste.FileSize)
+                liste.MaxFileSize = 0
+                Assert.Equal(DevEx.FileList.eAddFileResult.FileAllreadyInList, liste.AddFile(a))
+            End Using
+        Finally
+            File.Delete(a) : File.Delete(b)
+        End Try
+    End Sub
+
 End Class

@@ -69,6 +69,21 @@ Public Class Part014LicenseTests
     End Sub
 
     <Fact>
+    Public Sub ActivationWizardKeepsNextClosedForAnInvalidKey()
+        Using frm As New NORNERIO.Standard.frmAppLic("MBCS_Test014", "MBCS Test", 4711, 10, 30)
+            frm.Show()
+            Application.DoEvents()
+            Dim wiz = CType(frm.Controls.Find("StepWizardControl", True)(0), AeroWizard.StepWizardControl)
+            Dim page = wiz.Pages.First(Function(p) p.Name = "Page_Aktivierung")
+            Dim txt = CType(page.Controls.Find("txtCDKey", True)(0), TextBox)
+            txt.Text = "aaaaa-bbbbb-ccccc-ddddd-eeeee"
+            Assert.Equal("AAAAA-BBBBB-CCCCC-DDDDD-EEEEE", txt.Text)
+            Assert.False(page.AllowNext)
+            frm.Close()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub OnlineActivationIsRefusedByTheLocalService()
         Using srv As New LicenseServiceStandIn.LicenseServer(8089)
             srv.Start()

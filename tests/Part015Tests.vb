@@ -168,4 +168,17 @@ Public Class Part015Tests
             System.IO.Directory.Delete(dir, True)
         End Try
     End Sub
+
+    <Fact>
+    Public Sub IsEqualData_ComparesParameters_NotJustNames()
+        Dim cs As New clsCoordinateSystems()
+        Dim utm32 = cs.GetProjectionInfo("+proj=utm +zone=32 +ellps=GRS80 +units=m +no_defs")
+        Dim tmerc9 = cs.GetProjectionInfo("+proj=tmerc +lat_0=0 +lon_0=9 +k=0.9996 +x_0=500000 +y_0=0 +ellps=GRS80 +units=m +no_defs")
+        Assert.True(cs.IsEqualData(utm32, tmerc9))
+        ' a LAEA without origin latitude is not EPSG 3035 (origin 52° N)
+        Dim laea52 = cs.GetProjectionInfo(3035)
+        Dim laea0 = cs.GetProjectionInfo("+proj=laea +lon_0=10 +x_0=4321000 +y_0=3210000 +ellps=GRS80 +units=m +no_defs")
+        Assert.False(cs.IsEqualData(laea52, laea0))
+        Assert.False(cs.IsEqualData(clsCoordinateSystems.Proj4_WGS84, cs.GetProjectionInfo(25832).ToProj4String()))
+    End Sub
 End Class

@@ -397,7 +397,7 @@ Partial Public Class frmAssiCheckMBCS
             .Description = "Legen Sie fest, ob Daten der Prüfdatenbank angepasst werden sollen."
             .Title = "MultiBaseCS Datenprüfung"
         End With
-        cmdRemoveUserCheck.Image = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.Access_16x16_72)
+        cmdRemoveUserCheck.Image = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.Access)
         cmdClearUserChecks.Image = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.MarkLoeschen_16x16_72)
         Page_ImportDataBaseProperties.HelpVisible = False
         Page_CheckItems.HelpVisible = False

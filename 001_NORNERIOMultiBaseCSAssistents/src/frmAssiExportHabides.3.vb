@@ -21,20 +21,20 @@ Partial Public Class frmAssiExportHabides
         ' application title, with an empty string if nothing is stored.
         txtFileName.Value = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "FileName", "")
 
-        CType(cmdClearSpecies, ButtonSpec).Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.icons_16x16_7446)
-        CType(cmdRemoveSpecies, ButtonSpec).Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.icons_16x16_7024)
+        CType(cmdClearSpecies, ButtonSpec).Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Garbage)
+        CType(cmdRemoveSpecies, ButtonSpec).Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Delete)
 
-        CType(cmdClearRegions, ButtonSpec).Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.icons_16x16_7446)
-        CType(cmdRemoveRegions, ButtonSpec).Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.icons_16x16_7024)
+        CType(cmdClearRegions, ButtonSpec).Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Garbage)
+        CType(cmdRemoveRegions, ButtonSpec).Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Delete)
 
-        CType(cmdClearBioReg, ButtonSpec).Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.icons_16x16_7446)
-        CType(cmdRemoveBioReg, ButtonSpec).Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.icons_16x16_7024)
-        CType(cmdClearActivity, ButtonSpec).Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.icons_16x16_7446)
-        CType(cmdRemoveActivity, ButtonSpec).Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.icons_16x16_7024)
-        CType(cmdClearMethods, ButtonSpec).Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.icons_16x16_7446)
-        CType(cmdRemoveMethod, ButtonSpec).Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.icons_16x16_7024)
-        CType(cmdClearReasons, ButtonSpec).Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.icons_16x16_7446)
-        CType(cmdRemoveReasons, ButtonSpec).Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.icons_16x16_7024)
+        CType(cmdClearBioReg, ButtonSpec).Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Garbage)
+        CType(cmdRemoveBioReg, ButtonSpec).Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Delete)
+        CType(cmdClearActivity, ButtonSpec).Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Garbage)
+        CType(cmdRemoveActivity, ButtonSpec).Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Delete)
+        CType(cmdClearMethods, ButtonSpec).Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Garbage)
+        CType(cmdRemoveMethod, ButtonSpec).Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Delete)
+        CType(cmdClearReasons, ButtonSpec).Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Garbage)
+        CType(cmdRemoveReasons, ButtonSpec).Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Delete)
 
         CreateContextMenu()
 
@@ -53,13 +53,13 @@ Partial Public Class frmAssiExportHabides
 
         With _App.NetObjects
 
-            .Controls.AddToolStripMenuItem(_ContextMenu, cMenu_AddNew_Amphibien.ToString, "Amphibien/Reptilien", cMenu_AddNew_Amphibien, .RessourcenFiles.GetImage(eIcons16.icons_16x16_7152), "Amphibien/Reptilien", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
-            .Controls.AddToolStripMenuItem(_ContextMenu, cMenu_AddNew_Fische.ToString, "Fische", cMenu_AddNew_Fische, .RessourcenFiles.GetImage(eIcons16.icons_16x16_7153), "Fische", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
-            .Controls.AddToolStripMenuItem(_ContextMenu, cMenu_AddNew_Saeugetiere.ToString, "Säugetiere", cMenu_AddNew_Saeugetiere, .RessourcenFiles.GetImage(eIcons16.icons_16x16_7154), "Säugetiere", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
-            .Controls.AddToolStripMenuItem(_ContextMenu, cMenu_AddNew_Voegel.ToString, "Vögel", cMenu_AddNew_Voegel, .RessourcenFiles.GetImage(eIcons16.icons_16x16_7155), "Vögel", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
-            .Controls.AddToolStripMenuItem(_ContextMenu, cMenu_AddNew_Wirbellose.ToString, "Wirbellose", cMenu_AddNew_Wirbellose, .RessourcenFiles.GetImage(eIcons16.icons_16x16_7156), "Wirbellose", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
-            .Controls.AddToolStripMenuItem(_ContextMenu, cMenu_AddNew_Pflanzen.ToString, "Pflanzen", cMenu_AddNew_Pflanzen, .RessourcenFiles.GetImage(eIcons16.icons_16x16_7157), "Pflanzen", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
-            .Controls.AddToolStripMenuItem(_ContextMenu, cMenu_AddNew_Pilze.ToString, "Pilze", cMenu_AddNew_Pilze, .RessourcenFiles.GetImage(eIcons16.icons_16x16_7158), "Pilze", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
+            .Controls.AddToolStripMenuItem(_ContextMenu, cMenu_AddNew_Amphibien.ToString, "Amphibien/Reptilien", cMenu_AddNew_Amphibien, .RessourcenFiles.GetImage(eIcons16.Kategorie_1_Amphibien), "Amphibien/Reptilien", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
+            .Controls.AddToolStripMenuItem(_ContextMenu, cMenu_AddNew_Fische.ToString, "Fische", cMenu_AddNew_Fische, .RessourcenFiles.GetImage(eIcons16.Kategorie_2_Fische), "Fische", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
+            .Controls.AddToolStripMenuItem(_ContextMenu, cMenu_AddNew_Saeugetiere.ToString, "Säugetiere", cMenu_AddNew_Saeugetiere, .RessourcenFiles.GetImage(eIcons16.Kategorie_3_Saeugetiere), "Säugetiere", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
+            .Controls.AddToolStripMenuItem(_ContextMenu, cMenu_AddNew_Voegel.ToString, "Vögel", cMenu_AddNew_Voegel, .RessourcenFiles.GetImage(eIcons16.Kategorie_4_Voegel), "Vögel", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
+            .Controls.AddToolStripMenuItem(_ContextMenu, cMenu_AddNew_Wirbellose.ToString, "Wirbellose", cMenu_AddNew_Wirbellose, .RessourcenFiles.GetImage(eIcons16.Kategorie_5_Wirbellose), "Wirbellose", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
+            .Controls.AddToolStripMenuItem(_ContextMenu, cMenu_AddNew_Pflanzen.ToString, "Pflanzen", cMenu_AddNew_Pflanzen, .RessourcenFiles.GetImage(eIcons16.Kategorie_6_Pflanzen), "Pflanzen", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
+            .Controls.AddToolStripMenuItem(_ContextMenu, cMenu_AddNew_Pilze.ToString, "Pilze", cMenu_AddNew_Pilze, .RessourcenFiles.GetImage(eIcons16.Kategorie_7_Pilze), "Pilze", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
 
         End With
 

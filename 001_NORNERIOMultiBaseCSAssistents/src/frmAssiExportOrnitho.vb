@@ -90,7 +90,7 @@ Public Class frmAssiExportOrnitho
 
         Me.Text = "Export-Assistent ornitho.de"
         With PictureBox
-            .Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons32.ornitho32)
+            .Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons32.Ornitho)
             .BorderStyle = BorderStyle.None
             .SizeMode = PictureBoxSizeMode.CenterImage
             .Visible = True

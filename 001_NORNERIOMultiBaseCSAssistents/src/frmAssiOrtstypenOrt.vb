@@ -75,7 +75,7 @@ Public Class frmAssiOrtstypenOrt
         _App = Ort.Application
 
         cmdClear.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Sonstiges16)
-        cmdDelete.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Delete16)
+        cmdDelete.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Delete)
 
     End Sub
 

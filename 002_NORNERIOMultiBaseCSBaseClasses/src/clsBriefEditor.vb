@@ -1087,7 +1087,7 @@ Public Class clsBriefEditor
         Dim oBeobachtung As clsBirdBaseBeobachtung
         Dim BeringerAdressat As String
 
-        s = New Text.StringBuilder
+        s = New System.Text.StringBuilder
 
         'Brief-Basisdaten
         If Content.Contains(clsTextbaustein.TAG_Brief_AktDatum) Then

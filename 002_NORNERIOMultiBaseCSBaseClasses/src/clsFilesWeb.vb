@@ -360,7 +360,7 @@ Public Class clsFilesWeb
 		Dim sFilePath As String = ""
 		Dim oActualFile As FileInfo
 		Dim iSize As Integer = 0
-		Dim oSql As New Text.StringBuilder
+		Dim oSql As New System.Text.StringBuilder
 		Dim oFiles As Byte() = Nothing
 		Dim sTempPath As String = ""
 		Dim sGUID_File_Formatted As String = ""
@@ -606,7 +606,7 @@ Public Class clsFilesWeb
 
 	Public Function SetNewFile(GUID_File As String, NewFilePath As String, PicturePath As String, FileNameIntern As String) As Boolean
 
-		Dim sSQL As New Text.StringBuilder
+		Dim sSQL As New System.Text.StringBuilder
 		Dim oActualFile As FileInfo
 		Dim oImg As Image = Nothing
 		Dim oImgFunc As New clsImage

@@ -359,7 +359,7 @@ Partial Public Class clsFunctions
         ' comma-separated list in the same SQL format that FormatGUID produces.
         If OnlyForOrt = False Then
             If Parents_GUIDs.Trim = "" Then
-                Dim rSB As New Text.StringBuilder
+                Dim rSB As New System.Text.StringBuilder
                 For Each item In Me.GetParentsGUIDs(Application, GUID_Ort, "")
                     If rSB.Length > 0 Then
                         rSB.Append(",")

@@ -66,7 +66,7 @@ Partial Public Class clsFunctions
             RegionImListe = New udtRegionsdatenSimple
             RegionImListe.Region = "Räumliche Einheiten ohne Zuordnung"
             RegionImListe.GUID_Region = FormatGUID_Std("{B877B9FE-96F0-418F-8913-5F29EF85C2CB}")
-            RegionImListe.ID_Regiontyp = clsEnums.eRegionTyp.NONE
+            RegionImListe.ID_Regiontyp = Nothing
             List.Add(RegionImListe)
 
             Return List
@@ -85,7 +85,7 @@ Partial Public Class clsFunctions
                     ' The start entry keeps the GUID in the caller's form, not the standardized
                     ' one.
                     RegionImListe.GUID_Region = GUID_Region
-                    RegionImListe.ID_Regiontyp = clsEnums.eRegionTyp.NONE
+                    RegionImListe.ID_Regiontyp = Nothing
                     List.Add(RegionImListe)
 
                     Return List
@@ -94,7 +94,7 @@ Partial Public Class clsFunctions
                     RegionImListe = New udtRegionsdatenSimple
                     RegionImListe.Region = RegionBez
                     RegionImListe.GUID_Region = GUID_Region
-                    RegionImListe.ID_Regiontyp = clsEnums.eRegionTyp.NONE
+                    RegionImListe.ID_Regiontyp = Nothing
                     List.Add(RegionImListe)
 
                     Return List

@@ -302,7 +302,7 @@ Public Class ctlReferenzEditArten
       oControls.AddToolStripSeparator(_ContextMenu_Tree, "", Nothing)
       oControls.AddToolStripMenuItem(_ContextMenu_Tree, cCMenu_RefreshNode.ToString,
                                      "Aktualisieren", cCMenu_RefreshNode,
-                                     _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Refresh_16x16),
+                                     _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Refresh),
                                      "Aktualisiert den ausgewählten Knoten.",
                                      System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
       oControls.AddToolStripSeparator(_ContextMenu_Tree, "", Nothing)

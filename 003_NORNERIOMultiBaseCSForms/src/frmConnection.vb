@@ -330,10 +330,10 @@ Public Class frmConnection
 
 			Select Case udl.DBMS
 				Case Standard.BaseClasses.Enums.eDBMS.Oracle
-					imgSQLite = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.BirdBase16x16_69)
+					imgSQLite = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.BirdBase)
 
 				Case Standard.BaseClasses.Enums.eDBMS.MySQL
-					imgSQLite = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.BirdBase16x16_70)
+					imgSQLite = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.BirdBase)
 
 				Case Standard.BaseClasses.Enums.eDBMS.SQLox
 					imgSQLite = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.BirdBaseMultiBaseCSDatabase_16x16_72)
@@ -360,10 +360,10 @@ Public Class frmConnection
 
 				Select Case udl.DBMS
 					Case Standard.BaseClasses.Enums.eDBMS.Oracle
-						imgSQLite = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.BirdBase16x16_69)
+						imgSQLite = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.BirdBase)
 
 					Case Standard.BaseClasses.Enums.eDBMS.MySQL
-						imgSQLite = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.BirdBase16x16_70)
+						imgSQLite = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.BirdBase)
 
 					Case Standard.BaseClasses.Enums.eDBMS.SQLox
 						imgSQLite = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.BirdBaseMultiBaseCSDatabase_16x16_72)

@@ -56,7 +56,7 @@ Partial Public Class frmEditGruppenbeobachtung
         ' duplicate value would give two entries the same string, so every value used in this menu
         ' must stay unique.
         cmnu = cls.AddToolStripMenuItem(_ContextMenu_Allgemein, cMenu_Allgemein_Copy.ToString,
-                                        "Schlüsselwerte kopieren", cMenu_Allgemein_Copy, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.i7148), "Schlüsselwerte kopieren",
+                                        "Schlüsselwerte kopieren", cMenu_Allgemein_Copy, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Copy), "Schlüsselwerte kopieren",
                                         ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
 
         With cmnu
@@ -184,10 +184,10 @@ Partial Public Class frmEditGruppenbeobachtung
         ' Both the enable entry and the disable entry are always added. Nothing in this method
         ' hides or disables either of them.
         cls.AddToolStripMenuItem(_ContextMenu_Allgemein, cMenu_Allgemein_Lock_Enable.ToString,
-                                "Änderungsschutz einschalten", cMenu_Allgemein_Lock_Enable, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.i7127), "Änderungsschutz einschalten",
+                                "Änderungsschutz einschalten", cMenu_Allgemein_Lock_Enable, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Lock), "Änderungsschutz einschalten",
                                 ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
         cls.AddToolStripMenuItem(_ContextMenu_Allgemein, cMenu_Allgemein_Lock_Disable.ToString,
-                                 "Änderungsschutz ausschalten", cMenu_Allgemein_Lock_Disable, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.i7128), "Änderungsschutz ausschalten",
+                                 "Änderungsschutz ausschalten", cMenu_Allgemein_Lock_Disable, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Lock_Open), "Änderungsschutz ausschalten",
                                  ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
 
     End Sub

@@ -141,7 +141,7 @@ Partial Public Class frmEditUser
 
 
         cmdHerkunftAdd.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Plus_16)
-        cmdHerkunftDelete.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Delete_16)
+        cmdHerkunftDelete.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Delete)
         cmdHerkunftClear.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Clear_16)
 
         cmdAddUserPublicDirectory.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Domian_Gruppe_16)
@@ -154,7 +154,7 @@ Partial Public Class frmEditUser
         cmdOffiziell.ToolTipTitle = "Benutzer aus öffentlichem Verzeichnis"
 
 
-        cmdModeRights.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Lock_open_16)
+        cmdModeRights.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Lock_Open)
         cmdModeRights.ToolTipTitle = "Benutzerrechte verwalten"
         ' The three mode buttons start hidden. They are shown only under the same conditions that
         ' let Modus leave UserRights.

@@ -134,11 +134,11 @@ Partial Public Class frmEditZusatzBeobachtung
         'Allgemeine Felder sperren Menüpunkt anfügen
         With oControls
             .AddToolStripMenuItem(Me._ContextMenu_Allgemein, cMenu_Allgemein_Lock_Enable.ToString, "Änderungsschutz einschalten", cMenu_Allgemein_Lock_Enable,
-                                  _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Schloss_geschlossen_7127), "Änderungsschutz einschalten",
+                                  _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Lock), "Änderungsschutz einschalten",
                                   ToolStripItemDisplayStyle.ImageAndText, Sub(sender As Object, e As EventArgs) Menu_Clicked(sender, e, ""), Keys.None)
             'Allgemeine Felder entsperren Menüpunkt anfügen
             .AddToolStripMenuItem(Me._ContextMenu_Allgemein, cMenu_Allgemein_Lock_Disable.ToString, "Änderungsschutz ausschalten", cMenu_Allgemein_Lock_Disable,
-                                  _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Schloss_geoeffnet_7128), "Änderungsschutz ausschalten",
+                                  _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Lock_Open), "Änderungsschutz ausschalten",
                                   ToolStripItemDisplayStyle.ImageAndText, Sub(sender As Object, e As EventArgs) Menu_Clicked(sender, e, ""), Keys.None)
 
 

@@ -55,7 +55,7 @@ Partial Public Class Beobachtungen_List
             .AddToolStripSeparator(_ContextMenuFilterBar)
 
             .AddToolStripMenuItem(_ContextMenuFilterBar, eMenu.cCMenu_FilterBar_ShowFilter.ToString, "aktuellen Filter anzeigen", eMenu.cCMenu_FilterBar_ShowFilter, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.filter), "aktuellen Filter anzeigen", ToolStripItemDisplayStyle.Image, AddressOf Me.Menu_Clicked)
-            .AddToolStripMenuItem(_ContextMenuFilterBar, eMenu.cCMenu_FilterBar_ClearFilter.ToString, "Filter löschen", eMenu.cCMenu_FilterBar_ClearFilter, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.filter_delete), "Filter löschen", ToolStripItemDisplayStyle.Image, AddressOf Me.Menu_Clicked)
+            .AddToolStripMenuItem(_ContextMenuFilterBar, eMenu.cCMenu_FilterBar_ClearFilter.ToString, "Filter löschen", eMenu.cCMenu_FilterBar_ClearFilter, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.FilterDelete), "Filter löschen", ToolStripItemDisplayStyle.Image, AddressOf Me.Menu_Clicked)
             .AddToolStripMenuItem(_ContextMenuFilterBar, eMenu.cCMenu_FilterBar_ResetFilter.ToString, "Filter entfernen", eMenu.cCMenu_FilterBar_ResetFilter, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.filter_remove), "Filter entfernen", ToolStripItemDisplayStyle.Image, AddressOf Me.Menu_Clicked)
             .AddToolStripSeparator(_ContextMenuFilterBar)
 

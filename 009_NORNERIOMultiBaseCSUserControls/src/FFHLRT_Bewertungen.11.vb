@@ -74,14 +74,14 @@ Partial Public Class FFHLRT_Bewertungen
                         Me.DataGrid_Bewertungen.RowHeadersBorderStyle = DataGridViewHeaderBorderStyle.[Single]
                         ' The icon sits 12 px right of and 4 px below the top-left corner of the
                         ' cell. Handled stops the grid from painting the header over it.
-                        e.Graphics.DrawImage(Application.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.i7601_Vorhaben_v2), e.CellBounds.X + 12, e.CellBounds.Y + 4)
+                        e.Graphics.DrawImage(Application.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Document_Plain_Edit), e.CellBounds.X + 12, e.CellBounds.Y + 4)
                         e.Handled = True
 
                     Case "Img_Bemerkung".ToLower
                         e.Paint(e.CellBounds, DataGridViewPaintParts.Focus)
 
                         Me.DataGrid_Bewertungen.RowHeadersBorderStyle = DataGridViewHeaderBorderStyle.[Single]
-                        e.Graphics.DrawImage(Application.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.i7161_Freitext), e.CellBounds.X + 12, e.CellBounds.Y + 4)
+                        e.Graphics.DrawImage(Application.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.PinBoard), e.CellBounds.X + 12, e.CellBounds.Y + 4)
                         e.Handled = True
 
                     Case Else
@@ -119,7 +119,7 @@ Partial Public Class FFHLRT_Bewertungen
                         e.Paint(e.CellBounds, DataGridViewPaintParts.Focus)
 
                         Me.DataGrid_Gesamtbewertung.RowHeadersBorderStyle = DataGridViewHeaderBorderStyle.[Single]
-                        e.Graphics.DrawImage(Application.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.i7601_Vorhaben_v2), e.CellBounds.X + 12, e.CellBounds.Y + 4)
+                        e.Graphics.DrawImage(Application.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Document_Plain_Edit), e.CellBounds.X + 12, e.CellBounds.Y + 4)
                         e.Handled = True
 
                     Case Else

@@ -27,7 +27,7 @@ Partial Public Class FFHLRT_Bewertungen
         cmdZusatzinfos.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.DetailsInfo16)
         cmdGesamtbewertungen.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.SummenfunktionGrau)
         cmdParameterInfos.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.DetailsAuth16)
-        cmdShowPDF.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.PDF16)
+        cmdShowPDF.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.PDF)
         cmdShowMap.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.ViewMapDklBlue16)
         cmdOtherData.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.DetailsLink16)
         cmdHasErrorsOrt.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Frage)

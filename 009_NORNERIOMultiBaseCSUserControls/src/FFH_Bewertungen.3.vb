@@ -210,7 +210,7 @@ Partial Public Class FFH_Bewertungen
                               "Änderungsprotokoll für das Merkmal anzeigen", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
 
         _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenu_List, cCMenu_List_Delete_Bewertung.ToString, "Daten zum Merkmal löschen",
-                              cCMenu_List_Delete_Bewertung, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Delete_16x16),
+                              cCMenu_List_Delete_Bewertung, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Delete),
                               "Daten zum Merkmal löschen", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
 
         ' Right-clicking DataGrid_Bewertungen opens this menu. The map, edit and observation menus

@@ -32,26 +32,26 @@ Partial Public Class FFH_Bewertungen
 
         'Bilder festlegen
         cmdReload.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.RELOAD_16x16)
-        cmdSave.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.SAVE_16x16)
+        cmdSave.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Save)
 
         cmdAddBeobachtung.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.PLUS_16x16)
         cmdEdit.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.EDIT_16x16)
-        cmdAggregationBundesland.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.DATA_16x16)
-        cmdCopy.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.COPY_16x16)
+        cmdAggregationBundesland.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Data)
+        cmdCopy.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Copy)
         cmdZusatzinfos.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.INFO_16x16)
-        cmdGesamtbewertungen.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.DATA_16x16)
-        cmdParameterInfos.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.HELP_16x16)
-        cmdShowPDF.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.PDF_16x16)
+        cmdGesamtbewertungen.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Data)
+        cmdParameterInfos.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Help)
+        cmdShowPDF.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.PDF)
         cmdShowMap.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.MAP_16x16)
         cmdOtherData.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.GET_OTHER_OBS_16x16)
 
         'Fehlerbilder und unsichtbar
-        cmdHasErrorsOrt.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.WARNING_16x16)
+        cmdHasErrorsOrt.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Warning)
 
         'Fehlerbilder und unsichtbar
-        cmdHasErrorsBewertungen.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.WARNING_16x16)
+        cmdHasErrorsBewertungen.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Warning)
 
-        cmdEmptyData.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.DELETE_16x16)
+        cmdEmptyData.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Delete)
 
         ' Starts hidden and disabled. ReloadData_Ortsdaten toggles only Visible, so the button
         ' stays disabled and carries the error list in its tooltip.

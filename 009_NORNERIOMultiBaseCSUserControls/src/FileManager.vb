@@ -285,7 +285,7 @@ Public Class FileManager
 		With _App.NetObjects.Controls
 			' The Name passed here is the constant as text; _ContextMenu_Opening looks items up by
 			' that key.
-			.AddToolStripMenuItem(_ContextMenu, cCMenu_CopyValue.ToString, "Kopieren", cCMenu_CopyValue, _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.copy_7148), "Kopiert den Wert der Zelle in die Zwischenablage", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked)
+			.AddToolStripMenuItem(_ContextMenu, cCMenu_CopyValue.ToString, "Kopieren", cCMenu_CopyValue, _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.Copy), "Kopiert den Wert der Zelle in die Zwischenablage", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked)
 
 			.AddToolStripSeparator(_ContextMenu)
 
@@ -305,9 +305,9 @@ Public Class FileManager
 
 			.AddToolStripSeparator(_ContextMenu)
 
-			.AddToolStripMenuItem(_ContextMenu, cCMenu_AddFiles.ToString, "Dateien hinzufügen", cCMenu_AddFiles, _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.add_7562), "Neue Dateien hinzufügen", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked)
-			.AddToolStripMenuItem(_ContextMenu, cCMenu_AddURL.ToString, "URL hinzufügen", cCMenu_AddURL, _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.add_7562), "Neue Datei aus einer URL hinzufügen", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked)
-			.AddToolStripMenuItem(_ContextMenu, cCMenu_RemoveFiles.ToString, "Dateien löschen", cCMenu_RemoveFiles, _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.remove_7189), "Ausgewählte Dateien löschen", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked)
+			.AddToolStripMenuItem(_ContextMenu, cCMenu_AddFiles.ToString, "Dateien hinzufügen", cCMenu_AddFiles, _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.Add_Blue_2019), "Neue Dateien hinzufügen", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked)
+			.AddToolStripMenuItem(_ContextMenu, cCMenu_AddURL.ToString, "URL hinzufügen", cCMenu_AddURL, _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.Add_Blue_2019), "Neue Datei aus einer URL hinzufügen", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked)
+			.AddToolStripMenuItem(_ContextMenu, cCMenu_RemoveFiles.ToString, "Dateien löschen", cCMenu_RemoveFiles, _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.Minus), "Ausgewählte Dateien löschen", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked)
 
 			.AddToolStripSeparator(_ContextMenu)
 
@@ -316,9 +316,9 @@ Public Class FileManager
 
 			.AddToolStripSeparator(_ContextMenu)
 
-			.AddToolStripMenuItem(_ContextMenu, cCMenu_UploadFiles.ToString, "Dateien zum Hochladen markieren", cCMenu_UploadFiles, _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.cloud_upload_7499), "Ausgewählte Dateien zum Hochladen auf den melrevik-Webserver markieren (maximal 10 MB pro Datei)", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked)
-			.AddToolStripMenuItem(_ContextMenu, cCMenu_UploadFilesNow.ToString, "Dateien sofort hochladen", cCMenu_UploadFilesNow, _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.cloud_upload_7499), "Ausgewählte Dateien auf den melrevik-Webserver hochladen (maximal 10 MB pro Datei)", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked)
-			.AddToolStripMenuItem(_ContextMenu, cCMenu_DownloadFilesNow.ToString, "Dateien sofort herunterladen", cCMenu_DownloadFilesNow, _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.cloud_upload_7500), "Ausgewählte Dateien vom melrevik-Webserver herunterladen", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked)
+			.AddToolStripMenuItem(_ContextMenu, cCMenu_UploadFiles.ToString, "Dateien zum Hochladen markieren", cCMenu_UploadFiles, _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.Upload), "Ausgewählte Dateien zum Hochladen auf den melrevik-Webserver markieren (maximal 10 MB pro Datei)", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked)
+			.AddToolStripMenuItem(_ContextMenu, cCMenu_UploadFilesNow.ToString, "Dateien sofort hochladen", cCMenu_UploadFilesNow, _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.Upload), "Ausgewählte Dateien auf den melrevik-Webserver hochladen (maximal 10 MB pro Datei)", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked)
+			.AddToolStripMenuItem(_ContextMenu, cCMenu_DownloadFilesNow.ToString, "Dateien sofort herunterladen", cCMenu_DownloadFilesNow, _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.Download), "Ausgewählte Dateien vom melrevik-Webserver herunterladen", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked)
 		End With
 
 		Me.GridGroupingControl.ContextMenuStrip = _ContextMenu

@@ -178,7 +178,7 @@ Public Class Gebiete_Journal
         ContextMenu_Init()
         '
         cmdJournal_Add.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Add_16x16)
-        cmdJournal_Delete.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Delete_16x16)
+        cmdJournal_Delete.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Delete)
         cmdJournal_Edit.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Edit_16x16)
         cmdJournal_ExportXLS.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Excel2013_16x16)
     End Sub
@@ -197,7 +197,7 @@ Public Class Gebiete_Journal
         '
         oControls.AddToolStripMenuItem(_ContextMenu, cCMenu_AddNew.ToString, "Eintrag hinzufügen", cCMenu_AddNew, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Form_Add_16x16), "Eintrag hinzufügen...", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
         oControls.AddToolStripMenuItem(_ContextMenu, cCMenu_Edit.ToString, "Eintrag bearbeiten", cCMenu_Edit, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Form_Edit_16x16), "Eintrag bearbeiten...", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-        oControls.AddToolStripMenuItem(_ContextMenu, cCMenu_Delete.ToString, "Eintrag löschen", cCMenu_Delete, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Delete_16x16), "Eintrag löschen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+        oControls.AddToolStripMenuItem(_ContextMenu, cCMenu_Delete.ToString, "Eintrag löschen", cCMenu_Delete, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Delete), "Eintrag löschen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
         '
         GridGroupingEx.ContextMenuStrip = _ContextMenu
     End Sub

@@ -367,7 +367,7 @@ Partial Public Class Gebiete_Tree
           iconBounds.Offset(-2, 0)
 
           Syncfusion.Windows.Forms.IconPainter.PaintIcon(e.Inner.Graphics, iconBounds, Point.Empty,
-                                _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Folder_gesperrt_96x16_7127),
+                                _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Lock),
                                 Color.Transparent)
 
         ElseIf NORNERIO.Standard.Components.clsGlobalFunctions.NZ(GridGroupingControl.Table.Records(mRecordIndex)(
@@ -382,7 +382,7 @@ Partial Public Class Gebiete_Tree
           iconBounds.Offset(-2, 0)
 
           Syncfusion.Windows.Forms.IconPainter.PaintIcon(e.Inner.Graphics, iconBounds, Point.Empty,
-                                _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Folder_persoenlich_96x16_7275),
+                                _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Certificate),
                                 Color.Transparent)
 
         Else

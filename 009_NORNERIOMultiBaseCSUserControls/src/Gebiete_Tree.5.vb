@@ -88,23 +88,23 @@ Partial Public Class Gebiete_Tree
 
             ' Images are looked up by these string keys, so the names must stay unchanged; the
             ' folder keys come from the constants above.
-            .Images.Add(cFolderYellow, _App.NetObjects.RessourcenFiles.GetImage(eIcons19.Folder_Yellow_Closed))
+            .Images.Add(cFolderYellow, _App.NetObjects.RessourcenFiles.GetImage(eIcons19.Folder_Yellow_Closed_19))
 
-            .Images.Add("Shape_Line", _App.NetObjects.RessourcenFiles.GetImage(eIcons19.Shape_Line))
-            .Images.Add("Shape_Polygon", _App.NetObjects.RessourcenFiles.GetImage(eIcons19.Shape_Polygon))
-            .Images.Add("Shape_Point", _App.NetObjects.RessourcenFiles.GetImage(eIcons19.Shape_Point))
-            .Images.Add("Shape_Unknown", _App.NetObjects.RessourcenFiles.GetImage(eIcons19.Shape_Unknown))
+            .Images.Add("Shape_Line", _App.NetObjects.RessourcenFiles.GetImage(eIcons19.Shape_Line_19))
+            .Images.Add("Shape_Polygon", _App.NetObjects.RessourcenFiles.GetImage(eIcons19.Shape_Polygon_19))
+            .Images.Add("Shape_Point", _App.NetObjects.RessourcenFiles.GetImage(eIcons19.Shape_Point_19))
+            .Images.Add("Shape_Unknown", _App.NetObjects.RessourcenFiles.GetImage(eIcons19.Shape_Unknown_19))
 
-            .Images.Add(cFolderGreen, _App.NetObjects.RessourcenFiles.GetImage(eIcons19.Folder_Green_Closed))
-            .Images.Add(cFolderGray, _App.NetObjects.RessourcenFiles.GetImage(eIcons19.Folder_Gray_Closed))
+            .Images.Add(cFolderGreen, _App.NetObjects.RessourcenFiles.GetImage(eIcons19.Folder_Green_Closed_19))
+            .Images.Add(cFolderGray, _App.NetObjects.RessourcenFiles.GetImage(eIcons19.Folder_Gray_Closed_19))
 
-            .Images.Add("Shape_Line_Gray", _App.NetObjects.RessourcenFiles.GetImage(eIcons19.Shape_Line_Gray))
-            .Images.Add("Shape_Polygon_Gray", _App.NetObjects.RessourcenFiles.GetImage(eIcons19.Shape_Polygon_Gray))
-            .Images.Add("Shape_Point_Gray", _App.NetObjects.RessourcenFiles.GetImage(eIcons19.Shape_Point_Gray))
-            .Images.Add("Shape_Unknown_Gray", _App.NetObjects.RessourcenFiles.GetImage(eIcons19.Shape_Unknown_Gray))
+            .Images.Add("Shape_Line_Gray", _App.NetObjects.RessourcenFiles.GetImage(eIcons19.Shape_Line_Gray_19))
+            .Images.Add("Shape_Polygon_Gray", _App.NetObjects.RessourcenFiles.GetImage(eIcons19.Shape_Polygon_Gray_19))
+            .Images.Add("Shape_Point_Gray", _App.NetObjects.RessourcenFiles.GetImage(eIcons19.Shape_Point_Gray_19))
+            .Images.Add("Shape_Unknown_Gray", _App.NetObjects.RessourcenFiles.GetImage(eIcons19.Shape_Unknown_Gray_19))
 
-            .Images.Add("Data_Out", _App.NetObjects.RessourcenFiles.GetImage(eIcons19.Data_Out))
-            .Images.Add("Certificate", _App.NetObjects.RessourcenFiles.GetImage(eIcons19.Certificate))
+            .Images.Add("Data_Out", _App.NetObjects.RessourcenFiles.GetImage(eIcons19.Data_Out_19))
+            .Images.Add("Certificate", _App.NetObjects.RessourcenFiles.GetImage(eIcons19.Certificate_19))
 
 
 

@@ -583,7 +583,7 @@ Public Class KorrekturElemente
                             Dim rectPainter As Rectangle = Rectangle.FromLTRB(e.Inner.Bounds.Right - 15, e.Inner.Bounds.Top, e.Inner.Bounds.Right, e.Inner.Bounds.Bottom)
                             rectPainter.Offset(-6, 0)
 
-                            IconPainter.PaintIcon(e.Inner.Graphics, rectPainter, Point.Empty, CType(_App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.access7275), Bitmap), Color.Transparent)
+                            IconPainter.PaintIcon(e.Inner.Graphics, rectPainter, Point.Empty, CType(_App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.Certificate), Bitmap), Color.Transparent)
 
                         End If
 

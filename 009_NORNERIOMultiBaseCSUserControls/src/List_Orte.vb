@@ -140,11 +140,11 @@ Public Class List_Orte
 
     With MyCMIO
       .AddToolStripMenuItem(Me._ContextMenu_List, cCMenu_List_EditOrt.ToString, "Ort bearbeiten", cCMenu_List_EditOrt,
-                        _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.Edit_7059),
+                        _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.PropertySheet),
                         "Öffnet den Dialog zum Bearbeiten des Ortes.", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked,
                         Keys.None)
       .AddToolStripMenuItem(Me._ContextMenu_List, cCMenu_List_ShowOrt.ToString, "In Karte anzeigen", cCMenu_List_ShowOrt,
-                        _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.Marker2_Position4_7026),
+                        _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.Earth_Location),
                         "In Karte anzeigen", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked,
                         Keys.None)
     End With

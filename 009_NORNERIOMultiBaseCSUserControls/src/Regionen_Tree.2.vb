@@ -47,7 +47,7 @@ Partial Public Class Regionen_Tree
             _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenu_Tree, cCMenu_Tree_ResolveGroup.ToString, "Gruppe auflösen", cCMenu_Tree_ResolveGroup, Nothing, "Gruppe auflösen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
             _App.NetObjects.Controls.AddToolStripSeparator(_ContextMenu_Tree, "", Nothing)
 
-            _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenu_Tree, cCMenu_Tree_Refresh.ToString, "Aktualisieren", cCMenu_Tree_Refresh, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Refresh16), "Aktualisieren", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
+            _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenu_Tree, cCMenu_Tree_Refresh.ToString, "Aktualisieren", cCMenu_Tree_Refresh, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Refresh), "Aktualisieren", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
         End With
         'ListView
         With _ContextMenu_List
@@ -59,7 +59,7 @@ Partial Public Class Regionen_Tree
             .ShowImageMargin = True
             .ShowItemToolTips = True
         End With
-        _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenu_List, cCMenu_List_CopyValue.ToString, "Kopieren", cCMenu_List_CopyValue, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Copy16), "Kopieren", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+        _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenu_List, cCMenu_List_CopyValue.ToString, "Kopieren", cCMenu_List_CopyValue, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Copy), "Kopieren", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
         _App.NetObjects.Controls.AddToolStripSeparator(_ContextMenu_List, "", Nothing)
         _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenu_List, cCMenu_List_NewRegion.ToString, "Eintrag hinzufügen", cCMenu_List_NewRegion, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.ArrowReorder_16x16), "Räumliche Einheit hinzufügen...", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
         _App.NetObjects.Controls.AddToolStripSeparator(_ContextMenu_List, "", Nothing)
@@ -71,17 +71,17 @@ Partial Public Class Regionen_Tree
         _App.NetObjects.Controls.AddToolStripSeparator(_ContextMenu_List, "", Nothing)
         ' MenuItem holds the cloud submenu. The next four items are added beneath it, not to the
         ' list menu itself.
-        MenuItem = _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenu_List, cCMenu_List_EditCloud.ToString, "MultiBaseCS Cloud", cCMenu_List_EditCloud, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Cloud_Edit_51_41_7009), "MultiBaseCS Cloud", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
-        _App.NetObjects.Controls.AddToolStripMenuItem(MenuItem, cCMenu_List_EditCloud_SyncOn.ToString, "Für Synchronisation markieren", cCMenu_List_EditCloud_SyncOn, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.svString_LagerFeld7019), "Synchronisation mit der MultiBaseCS Cloud einschalten", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
-        _App.NetObjects.Controls.AddToolStripMenuItem(MenuItem, cCMenu_List_EditCloud_SyncOff.ToString, "Nicht für Synchronisation markieren", cCMenu_List_EditCloud_SyncOff, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.svString_LagerFeldOffeen7020), "Synchronisation für noch nicht synchronisierte Orte ausschalten", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
+        MenuItem = _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenu_List, cCMenu_List_EditCloud.ToString, "MultiBaseCS Cloud", cCMenu_List_EditCloud, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Cloud), "MultiBaseCS Cloud", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
+        _App.NetObjects.Controls.AddToolStripMenuItem(MenuItem, cCMenu_List_EditCloud_SyncOn.ToString, "Für Synchronisation markieren", cCMenu_List_EditCloud_SyncOn, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Checkbox), "Synchronisation mit der MultiBaseCS Cloud einschalten", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
+        _App.NetObjects.Controls.AddToolStripMenuItem(MenuItem, cCMenu_List_EditCloud_SyncOff.ToString, "Nicht für Synchronisation markieren", cCMenu_List_EditCloud_SyncOff, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Checkbox_unchecked), "Synchronisation für noch nicht synchronisierte Orte ausschalten", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
         _App.NetObjects.Controls.AddToolStripMenuItem(MenuItem, cCMenu_List_EditCloud_Reset_Upload.ToString, "Neu hochladen", cCMenu_List_EditCloud_Reset_Upload, Nothing, "Datensätze erneut in die MultiBaseCS Cloud heraufladen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
         _App.NetObjects.Controls.AddToolStripMenuItem(MenuItem, cCMenu_List_EditCloud_Reset_Download.ToString, "Neu herunterladen", cCMenu_List_EditCloud_Reset_Download, Nothing, "Datensätze erneut aus der MultiBaseCS Cloud herunterladen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
         ' MenuItem is reused for the official-element submenu, and its two switches go beneath it.
-        MenuItem = _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenu_List, cCMenu_List_Offiziell.ToString, "Offizielles Element", cCMenu_List_Offiziell, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.StarFill_16x16_7275), "Offizielles Element", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
-        _App.NetObjects.Controls.AddToolStripMenuItem(MenuItem, cCMenu_List_OffiziellEin.ToString, "Offizielles Element einschalten", cCMenu_List_OffiziellEin, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.svString_LagerFeld7019), "Offizielles Element einschalten", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
-        _App.NetObjects.Controls.AddToolStripMenuItem(MenuItem, cCMenu_List_OffiziellAus.ToString, "Offizielles Element ausschalten", cCMenu_List_OffiziellAus, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.svString_LagerFeldOffeen7020), "Offizielles Element ausschalten", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
-        _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenu_List, cCMenu_List_Refresh.ToString, "Aktualisieren", cCMenu_List_Refresh, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Refresh16), "Aktualisieren", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
+        MenuItem = _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenu_List, cCMenu_List_Offiziell.ToString, "Offizielles Element", cCMenu_List_Offiziell, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Certificate), "Offizielles Element", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
+        _App.NetObjects.Controls.AddToolStripMenuItem(MenuItem, cCMenu_List_OffiziellEin.ToString, "Offizielles Element einschalten", cCMenu_List_OffiziellEin, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Checkbox), "Offizielles Element einschalten", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
+        _App.NetObjects.Controls.AddToolStripMenuItem(MenuItem, cCMenu_List_OffiziellAus.ToString, "Offizielles Element ausschalten", cCMenu_List_OffiziellAus, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Checkbox_unchecked), "Offizielles Element ausschalten", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
+        _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenu_List, cCMenu_List_Refresh.ToString, "Aktualisieren", cCMenu_List_Refresh, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Refresh), "Aktualisieren", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
 
         ' The menus are attached only once they are fully built.
         trvGebiete.ContextMenuStrip = _ContextMenu_Tree
@@ -119,7 +119,7 @@ Partial Public Class Regionen_Tree
         With ImagePic
             .ColorDepth = ColorDepth.Depth32Bit
             .ImageSize = New Size(16, 16)
-            .Images.Add("Folder", NODRessourcen.GetImage(eIcons16.FolderClosed_16x16_7217))
+            .Images.Add("Folder", NODRessourcen.GetImage(eIcons16.Folder_2))
         End With
 
         With trvGebiete

@@ -346,7 +346,7 @@ Partial Public Class ShortcutBar
 
                             ' The tooltip text is empty for this entry, while the other entries
                             ' repeat their caption as tooltip.
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Benutzerverwaltung.ToString, "Benutzerverwaltung", eMenuConstants.Stammdaten_Benutzerverwaltung, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.User_16x16), "", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Benutzerverwaltung.ToString, "Benutzerverwaltung", eMenuConstants.Stammdaten_Benutzerverwaltung, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.User), "", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
                             oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_CustomSQLStatements.ToString, "Benutzerdefinierte SQL-Statements", eMenuConstants.Stammdaten_CustomSQLStatements, Nothing, "Benutzerdefinierte SQL-Statements", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                             oclsControls.AddToolStripSeparator(oMenuStrip, "", Nothing)
@@ -445,7 +445,7 @@ Partial Public Class ShortcutBar
 
                         oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_ReferenzlistenEinträge.ToString, "Referenzlisteneinträge", eMenuConstants.Stammdaten_ReferenzlistenEinträge, Nothing, "Referenzlisteneinträge", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
                         oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_CustomSQLStatements.ToString, "Benutzerdefinierte SQL-Statements", eMenuConstants.Stammdaten_CustomSQLStatements, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Statement_16x16), "Benutzerdefinierte SQL-Statements", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
-                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Benutzerverwaltung.ToString, "Benutzerverwaltung", eMenuConstants.Stammdaten_Benutzerverwaltung, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.User_16x16), "", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
+                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Benutzerverwaltung.ToString, "Benutzerverwaltung", eMenuConstants.Stammdaten_Benutzerverwaltung, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.User), "", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
 
                         oButtonDropdown.ContextMenuStrip = oMenuStrip
                     Case Else
@@ -506,7 +506,7 @@ Partial Public Class ShortcutBar
 
                 oButtonDropdown.ContextMenuStrip = oMenuStrip
 
-                oButtonDropdown = Control_Create_KryptonDropButton(tlpPage, "cmd_Page_Eingabe_" & CInt(eMenuConstants.Eingabe_Fische).ToString, "Fische", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Fish_16x16), eMenuConstants.Eingabe_Fische, True)
+                oButtonDropdown = Control_Create_KryptonDropButton(tlpPage, "cmd_Page_Eingabe_" & CInt(eMenuConstants.Eingabe_Fische).ToString, "Fische", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Fish), eMenuConstants.Eingabe_Fische, True)
                 oButtonDropdown.TabStop = False
                 oToolTip.SetToolTip(oButtonDropdown, oButtonDropdown.Text & " (Strg+2)")
 
@@ -665,7 +665,7 @@ Partial Public Class ShortcutBar
 
                 oButtonDropdown.ContextMenuStrip = oMenuStrip
 
-                oButtonDropdown = Control_Create_KryptonDropButton(tlpPage, "cmd_Page_Eingabe_" & CInt(eMenuConstants.Eingabe_Fische).ToString, "Fische", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Fish_16x16), eMenuConstants.Eingabe_Fische, True)
+                oButtonDropdown = Control_Create_KryptonDropButton(tlpPage, "cmd_Page_Eingabe_" & CInt(eMenuConstants.Eingabe_Fische).ToString, "Fische", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Fish), eMenuConstants.Eingabe_Fische, True)
                 oButtonDropdown.TabStop = False
                 oToolTip.SetToolTip(oButtonDropdown, oButtonDropdown.Text & " (Strg+2)")
 

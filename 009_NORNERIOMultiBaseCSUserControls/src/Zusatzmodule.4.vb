@@ -51,39 +51,39 @@ Partial Public Class Zusatzmodule
             .ImageSize = New Size(19, 16)
             .ColorDepth = ColorDepth.Depth32Bit
 
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Taxonomie_105))
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.InternetArchivierte_Websites_68))
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.InternetArchivierte_Websites_39))
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.InternetArchivierte_Websites_22))
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.InternetArchivierte_Websites_25))
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.InternetArchivierte_Websites_44))
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Workflow__Dokumenttyp_8))
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.IconsMDT_110))
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Aufnahmen_139)) 'Elektrobefischung
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Aufnahmen_140)) 'Elektrobefischung mit Prädatoren
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Aufnahmen_141)) 'THe Blind
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Aufnahmen_142)) 'Demersal Frame
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Aufnahmen_143)) 'Kastenreuse
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Aufnahmen_144)) 'Aalreuse
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Aufnahmen_145)) 'Kastenköderreuse
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Aufnahmen_153)) 'standardnet
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Aufnahmen_146)) 'Echolot
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Aufnahmen_147)) 'fyke_nets
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Aufnahmen_148)) 'trawling_net
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Aufnahmen_149)) 'otternet
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Aufnahmen_150)) 'litoral_net
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Aufnahmen_151)) 'plankton_net
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Aufnahmen_152)) 'palmer
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Taxonomie_105_19))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.InternetArchivierte_Websites_68_19))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.InternetArchivierte_Websites_39_19))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.InternetArchivierte_Websites_22_19))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.InternetArchivierte_Websites_25_19))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.InternetArchivierte_Websites_44_19))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Workflow__Dokumenttyp_8_19))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.IconsMDT_110_19))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Aufnahmen_139_19)) 'Elektrobefischung
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Aufnahmen_140_19)) 'Elektrobefischung mit Prädatoren
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Aufnahmen_141_19)) 'THe Blind
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Aufnahmen_142_19)) 'Demersal Frame
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Aufnahmen_143_19)) 'Kastenreuse
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Aufnahmen_144_19)) 'Aalreuse
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Aufnahmen_145_19)) 'Kastenköderreuse
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Aufnahmen_153_19)) 'standardnet
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Aufnahmen_146_19)) 'Echolot
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Aufnahmen_147_19)) 'fyke_nets
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Aufnahmen_148_19)) 'trawling_net
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Aufnahmen_149_19)) 'otternet
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Aufnahmen_150_19)) 'litoral_net
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Aufnahmen_151_19)) 'plankton_net
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Aufnahmen_152_19)) 'palmer
 
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Mehrzeilentext_Sehen_205))
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Mehrzeilentext_Sehen_221)) 'ScanFish
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Benutzerdokumentation_186))
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Benutzerdokumentation_188))
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Benutzerdokumentation_199))
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Benutzerdokumentation_205))
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Benutzerdokumentation_206))
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Benutzerdokumentation_209))
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Aufnahmen_157)) 'braunmueller
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Mehrzeilentext_Sehen_205_19))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Mehrzeilentext_Sehen_221_19)) 'ScanFish
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Benutzerdokumentation_186_19))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Benutzerdokumentation_188_19))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Benutzerdokumentation_199_19))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Benutzerdokumentation_205_19))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Benutzerdokumentation_206_19))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Benutzerdokumentation_209_19))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons19.Aufnahmen_157_19)) 'braunmueller
         End With
 
         CreateContextMenu()

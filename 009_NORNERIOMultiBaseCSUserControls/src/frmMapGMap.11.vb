@@ -621,7 +621,7 @@ Partial Public Class frmMapGMap
 
           If TypeOf (GMapControl.Manager.PrimaryCache) Is GMap.NET.CacheProviders.MsSQLPureImageCache Then
 
-            stlCacheDataBase.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.DatabaseSQLServer)
+            stlCacheDataBase.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.DataBase_SQLServer)
             stlCacheDataBase.ToolTipText = "SQL Server Kartencache: " & ServerCacheConnectionStringText
 
           ElseIf TypeOf (GMapControl.Manager.PrimaryCache) Is GMap.NET.CacheProviders.OraclePureImageCache Then

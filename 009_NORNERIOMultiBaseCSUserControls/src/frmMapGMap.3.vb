@@ -94,8 +94,8 @@ Partial Public Class frmMapGMap
 
         ' A Push button holds no pressed state and acts once per click.
         _Ribbon.Control_Create_KryptonRibbonGroupButton(Bearbeiten, "Objekte löschen", "",
-                                                        _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Trash_16x16),
-                                                        _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Trash_16x16),
+                                                        _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Trash),
+                                                        _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Trash),
                                                         cCMenu_Shape_Trash,
                                                         GroupButtonType.Push,
                                                         "Geometrieobjekte löschen",

@@ -70,14 +70,14 @@ Public Class frmSearchArt
         With _ImageList_KategorieIcons
             .ImageSize = New Size(19, 16)
             .ColorDepth = ColorDepth.Depth32Bit
-            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.map_point_art))
-            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.map_line_art))
-            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.map_polygon_art))
-            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.map_point_biotop))
-            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.map_line_biotop))
-            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.map_polygon_biotop))
-            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.map_polygon_flora_spezial))
-            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Nachweis))
+            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.map_point_art_19))
+            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.map_line_art_19))
+            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.map_polygon_art_19))
+            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.map_point_biotop_19))
+            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.map_line_biotop_19))
+            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.map_polygon_biotop_19))
+            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.map_polygon_flora_spezial_19))
+            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Nachweis_19))
         End With
 
         ' The form's size and position are restored from the stored settings, using 800 x 550 when

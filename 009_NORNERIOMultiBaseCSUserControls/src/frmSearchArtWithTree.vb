@@ -84,7 +84,7 @@ Public Class frmSearchArtWithTree
 
         cmdShowList.Image = Me.Application.NetObjects.RessourcenFiles.GetImage(eIcons16.MS_View_List_16_16)
         cmdShowTree.Image = Me.Application.NetObjects.RessourcenFiles.GetImage(eIcons16.Twitter_16_16)
-        cmdShowColumnSelector.Image = Me.Application.NetObjects.RessourcenFiles.GetImage(eIcons16.Gears_16x16)
+        cmdShowColumnSelector.Image = Me.Application.NetObjects.RessourcenFiles.GetImage(eIcons16.Gears)
         cmdRefreshData.Image = Me.Application.NetObjects.RessourcenFiles.GetImage(eIcons16.redo_green_16_16)
         cmdResizeColumns.Image = Me.Application.NetObjects.RessourcenFiles.GetImage(eIcons16.Column_16_16)
 
@@ -100,21 +100,21 @@ Public Class frmSearchArtWithTree
             .ImageSize = New Size(19, 16)
             .ColorDepth = ColorDepth.Depth32Bit
             '0
-            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Katgorie_Gesamt_Baum))
+            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Katgorie_Gesamt_Baum_19))
             '1
-            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Katgorie_Arten))
+            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Katgorie_Arten_19))
             '2
-            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Katgorie_strukturen))
+            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Katgorie_strukturen_19))
             '3
-            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Katgorie_Vorkommen))
+            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Katgorie_Vorkommen_19))
             '4
-            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Katgorie_aufgabe))
+            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Katgorie_aufgabe_19))
             '5
-            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Katgorie_Akteure))
+            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Katgorie_Akteure_19))
             '6
-            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Katgorie_Beobachter))
+            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Katgorie_Beobachter_19))
             '7
-            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Iguana_test_16x16))
+            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Iguana_test_16x16_19))
         End With
 
         'Standard- und Allefelder

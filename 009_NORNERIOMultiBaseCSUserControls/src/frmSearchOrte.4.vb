@@ -55,16 +55,16 @@ Partial Public Class frmSearchOrte
 
         ' Liste
         aKryptonRibbon.Control_Create_KryptonRibbonGroupButton(aktTripleGroup, "Liste", "",
-                                                               _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons32.view_list_details_fhd_3127),
-                                                               _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.view_list_details_7085),
+                                                               _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons32.Table),
+                                                               _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.Table_1),
                                                                cCMenu_Ansicht_Liste, GroupButtonType.Check,
                                                                "Ergebnis als Liste anzeigen", "Zeigt das Suchergebnis als Liste an.",
                                                                Keys.Control Or Keys.L, True, True, AddressOf Menu_Clicked)
 
         ' Check button paired with Liste, bound to Ctrl+K, while Liste uses Ctrl+L.
         aKryptonRibbon.Control_Create_KryptonRibbonGroupButton(aktTripleGroup, "Karte", "",
-                                                               _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons32.icon_karte_3050),
-                                                               _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.icon_karte_7100),
+                                                               _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons32.Earth_View),
+                                                               _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.Earth_View),
                                                                cCMenu_Ansicht_Karte, GroupButtonType.Check,
                                                                "Ergebnis als Karte anzeigen", "Zeigt das Suchergebnis als Karte an.",
                                                                Keys.Control Or Keys.K, True, True, AddressOf Menu_Clicked)
@@ -85,15 +85,15 @@ Partial Public Class frmSearchOrte
         aktTripleGroup.MaximumSize = GroupItemSize.Large
 
         aKryptonRibbon.Control_Create_KryptonRibbonGroupButton(aktTripleGroup, "Filter", "bearbeiten",
-                                                               _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons32.icon_rechteck_3386),
-                                                               _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.icon_rechteck_7450),
+                                                               _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons32.SpatialQuery_Edit),
+                                                               _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.Shape_Polygon_Edit),
                                                                cCMenu_SpatialQuery_Edit, GroupButtonType.Push,
                                                                "Räumlichen Filter bearbeiten", "Filtergeometrie zum räumlichen Filter hinzufügen oder bearbeiten.",
                                                                Keys.None, True, True, AddressOf Menu_Clicked)
 
         aKryptonRibbon.Control_Create_KryptonRibbonGroupButton(aktTripleGroup, "Geometrie", "einfügen",
-                                                               _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons32.clipboard_3388),
-                                                               _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.Dokument_paste_7148),
+                                                               _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons32.SpatialQuery_Paste),
+                                                               _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.Copy),
                                                                cCMenu_SpatialQuery_AddWKT, GroupButtonType.Push,
                                                                "Filtergeometrie (WKT) aus Zwischenablage einfügen", "Eine Filtergeometrie (WKT) aus der Zwischenablage zum räumlichen Filter hinzufügen.",
                                                                Keys.None, True, True, AddressOf Menu_Clicked)
@@ -106,15 +106,15 @@ Partial Public Class frmSearchOrte
         aktTripleGroup.MaximumSize = GroupItemSize.Large
 
         aKryptonRibbon.Control_Create_KryptonRibbonGroupButton(aktTripleGroup, "In Ausschnitt", "suchen",
-                                                               _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons32.Karten_select_3387),
-                                                               _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.icon_karte_7100),
+                                                               _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons32.SpatialQuery_World),
+                                                               _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.Earth_View),
                                                                cCMenu_SpatialQuery_SetMapRect, GroupButtonType.Push,
                                                                "In aktuellem Kartenausschnitt suchen", "Setzt den räumlichen Filter auf den aktuellen Kartenausschnitt.",
                                                                Keys.None, True, True, AddressOf Menu_Clicked)
 
         aKryptonRibbon.Control_Create_KryptonRibbonGroupButton(aktTripleGroup, "Filter", "entfernen",
-                                                               _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons32.icon_LöschenRahmen_3385),
-                                                               _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.icon_material_clear_all_7065),
+                                                               _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons32.SpatialQuery_Delete),
+                                                               _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.FilterDelete),
                                                                cCMenu_SpatialQuery_Clear, GroupButtonType.Push,
                                                                "Räumlichen Filter entfernen", "Entfernt den räumlichen Filter aus der Ortssuche.",
                                                                Keys.None, True, True, AddressOf Menu_Clicked)
@@ -137,8 +137,8 @@ Partial Public Class frmSearchOrte
         ' Aktualisieren
 
         aKryptonRibbon.Control_Create_KryptonRibbonGroupButton(aktTripleGroup, "Aktualisieren", "",
-                                                               _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons32.icon_aktualisieren_3122),
-                                                               _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.icon_refresh_7027),
+                                                               _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons32.Refresh),
+                                                               _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.Refresh),
                                                                cCMenu_Result_Refresh,
                                                                GroupButtonType.Push,
                                                                "Liste/Karte aktualisieren", "Aktualisiert die Anzeige der Listen- und der Kartenansicht.",
@@ -146,8 +146,8 @@ Partial Public Class frmSearchOrte
 
         ' Spaltenauwahl
         aKryptonRibbon.Control_Create_KryptonRibbonGroupButton(aktTripleGroup, "Spaltenauswahl", "",
-                                                               _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons32.table_sql_column_3108),
-                                                               _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.table_sql_column_7033),
+                                                               _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons32.Table_Column_Preferences),
+                                                               _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.Table_Column_Edit),
                                                                cCMenu_Result_Spaltenauswahl,
                                                                GroupButtonType.Push,
                                                                "Spaltenauswahl anpassen", "Legen Sie die in der Listenansicht anzuzeigenden Spalten fest.",
@@ -160,7 +160,7 @@ Partial Public Class frmSearchOrte
         '--------------------------------------------------------------------------------------------
         ' Ribbon Zusatzfelder
         '--------------------------------------------------------------------------------------------
-        aktGroup = aKryptonRibbon.Control_Create_KryptonRibbonGroup(cRibbon_Group_Zusatzfelder, "Zusatzfelder", "", True, _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.icon_zusatzfelder_7239), True, False)
+        aktGroup = aKryptonRibbon.Control_Create_KryptonRibbonGroup(cRibbon_Group_Zusatzfelder, "Zusatzfelder", "", True, _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.Gear), True, False)
         ' Together with the group image passed above, this lets the group collapse to a single
         ' button.
         aktGroup.AllowCollapsed = True
@@ -174,8 +174,8 @@ Partial Public Class frmSearchOrte
         aktTripleGroup.MaximumSize = GroupItemSize.Large
 
         aKryptonRibbon.Control_Create_KryptonRibbonGroupButton(aktTripleGroup, "Sichtbarkeit", "Zusatzfelder",
-                                                               _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons32.pack_3120),
-                                                               _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.pack_7161),
+                                                               _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons32.PinBoard),
+                                                               _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.PinBoard),
                                                                cCMenu_Zusatzfelder,
                                                                GroupButtonType.Check,
                                                                "Sichtbarkeit Zusatzfelder", "Zeigt die Zusatzfelder an oder blendet sie aus.",
@@ -183,8 +183,8 @@ Partial Public Class frmSearchOrte
 
         ' Ansicht
         aRibbonGroupButton = aKryptonRibbon.Control_Create_KryptonRibbonGroupButton(aktTripleGroup, "Ansicht", "Zusatzfelder",
-                                                                                    _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons32.dokument_text_3087),
-                                                                                    _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.Dokument_Text_7051),
+                                                                                    _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons32.Edit_3),
+                                                                                    _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.Edit_3),
                                                                                     cCMenu_AnsichtZusatzfelder,
                                                                                     GroupButtonType.DropDown,
                                                                                     "Ansicht der Zusatzfelder", "Legt die Anzeigeoptionen der Zusatzfelder fest.",

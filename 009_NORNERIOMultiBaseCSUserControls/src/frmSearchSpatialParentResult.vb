@@ -215,20 +215,20 @@ Public Class frmSearchSpatialParentResult
             With oImageList
                 .ColorDepth = ColorDepth.Depth32Bit
                 .ImageSize = New Size(19, 16)
-                .Images.Add("Folder_Yellow", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Folder_Yellow_NW))
-                .Images.Add("Shape_Line", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Ortsart_Linie_NW))
-                .Images.Add("Shape_Polygon", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Ortsart_Polygon_NW))
-                .Images.Add("Shape_Point", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Ortsart_Punkt_NW))
-                .Images.Add("Shape_Unknown", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Ortsart_Unbekannt_NW))
-                .Images.Add("Folder_Green", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Folder_Green_NW))
-                .Images.Add("Folder_Gray", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Folder_Gray_NW))
-                .Images.Add("Shape_Line_Gray", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Ortsart_Linie_Gray_NW))
-                .Images.Add("Shape_Polygon_Gray", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Ortsart_Polygon_Gray_NW))
-                .Images.Add("Shape_Point_Gray", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Ortsart_Punkt_Gray_NW))
-                .Images.Add("Shape_Unknown_Gray", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Ortsart_Unbekannt_Gray_NW))
+                .Images.Add("Folder_Yellow", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Folder_Yellow_NW_19))
+                .Images.Add("Shape_Line", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Ortsart_Linie_NW_19))
+                .Images.Add("Shape_Polygon", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Ortsart_Polygon_NW_19))
+                .Images.Add("Shape_Point", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Ortsart_Punkt_NW_19))
+                .Images.Add("Shape_Unknown", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Ortsart_Unbekannt_NW_19))
+                .Images.Add("Folder_Green", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Folder_Green_NW_19))
+                .Images.Add("Folder_Gray", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Folder_Gray_NW_19))
+                .Images.Add("Shape_Line_Gray", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Ortsart_Linie_Gray_NW_19))
+                .Images.Add("Shape_Polygon_Gray", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Ortsart_Polygon_Gray_NW_19))
+                .Images.Add("Shape_Point_Gray", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Ortsart_Punkt_Gray_NW_19))
+                .Images.Add("Shape_Unknown_Gray", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Ortsart_Unbekannt_Gray_NW_19))
 
-                .Images.Add("Data_Out", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Orte_Out_NW))
-                .Images.Add("Certificate", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Certificate))
+                .Images.Add("Data_Out", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Orte_Out_NW_19))
+                .Images.Add("Certificate", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Certificate_19))
             End With
             Me.GridGroupingControl.TableDescriptor.Columns("Ortsbezeichnung").Appearance.AnyRecordFieldCell.ImageList = oImageList
         End If
@@ -238,20 +238,20 @@ Public Class frmSearchSpatialParentResult
             With oImageList
                 .ColorDepth = ColorDepth.Depth32Bit
                 .ImageSize = New Size(19, 16)
-                .Images.Add("Folder_Yellow", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Folder_Yellow_NW))
-                .Images.Add("Shape_Line", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Ortsart_Linie_NW))
-                .Images.Add("Shape_Polygon", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Ortsart_Polygon_NW))
-                .Images.Add("Shape_Point", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Ortsart_Punkt_NW))
-                .Images.Add("Shape_Unknown", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Ortsart_Unbekannt_NW))
-                .Images.Add("Folder_Green", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Folder_Green_NW))
-                .Images.Add("Folder_Gray", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Folder_Gray_NW))
-                .Images.Add("Shape_Line_Gray", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Ortsart_Linie_Gray_NW))
-                .Images.Add("Shape_Polygon_Gray", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Ortsart_Polygon_Gray_NW))
-                .Images.Add("Shape_Point_Gray", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Ortsart_Punkt_Gray_NW))
-                .Images.Add("Shape_Unknown_Gray", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Ortsart_Unbekannt_Gray_NW))
+                .Images.Add("Folder_Yellow", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Folder_Yellow_NW_19))
+                .Images.Add("Shape_Line", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Ortsart_Linie_NW_19))
+                .Images.Add("Shape_Polygon", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Ortsart_Polygon_NW_19))
+                .Images.Add("Shape_Point", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Ortsart_Punkt_NW_19))
+                .Images.Add("Shape_Unknown", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Ortsart_Unbekannt_NW_19))
+                .Images.Add("Folder_Green", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Folder_Green_NW_19))
+                .Images.Add("Folder_Gray", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Folder_Gray_NW_19))
+                .Images.Add("Shape_Line_Gray", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Ortsart_Linie_Gray_NW_19))
+                .Images.Add("Shape_Polygon_Gray", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Ortsart_Polygon_Gray_NW_19))
+                .Images.Add("Shape_Point_Gray", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Ortsart_Punkt_Gray_NW_19))
+                .Images.Add("Shape_Unknown_Gray", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Ortsart_Unbekannt_Gray_NW_19))
 
-                .Images.Add("Data_Out", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Orte_Out_NW))
-                .Images.Add("Certificate", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Certificate))
+                .Images.Add("Data_Out", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Orte_Out_NW_19))
+                .Images.Add("Certificate", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Certificate_19))
             End With
             Me.GridGroupingControl.TableDescriptor.Columns("Ortsbezeichnung_Parent").Appearance.AnyRecordFieldCell.ImageList = oImageList
         End If

@@ -359,7 +359,7 @@ Partial Public Class GMapViewer
 
     Select Case Me.GMapControl.Manager.Mode
       Case AccessMode.ServerAndCache, AccessMode.ServerOnly
-        Me.stlConnection.Image = _Ressourcen.GetImage(RessourcenFiles.eIcons16.GlobeBlue)
+        Me.stlConnection.Image = _Ressourcen.GetImage(RessourcenFiles.eIcons16.Globe_Blue)
         Me.stlConnection.ToolTipText = "Lade Kartenkacheln aus dem Internet (" & ConnectionText.Trim & ")"
       Case AccessMode.CacheOnly
         Me.stlConnection.Image = _Ressourcen.GetImage(RessourcenFiles.eIcons16.Ausgrauen)

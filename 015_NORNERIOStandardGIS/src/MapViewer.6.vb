@@ -38,21 +38,21 @@ Partial Public Class MapViewer
         _StatusBar = _Bars.CreateStatusBar()
 
         ' Icons und Symbole
-        _Bars.AddCheckButton(_ToolBar, "In die Karte hineinzoomen", eMapMenu.ZoomIn, eIcons16.ZoomIn16, Keys.Control Or Keys.Add, "ZI", lClick, False, "", "", False)
-        _Bars.AddCheckButton(_ToolBar, "Aus der Karte herauszoomen", eMapMenu.ZoomOut, eIcons16.ZoomOut16, Keys.Control Or Keys.Subtract, "ZO", lClick, False, "", "", False)
+        _Bars.AddCheckButton(_ToolBar, "In die Karte hineinzoomen", eMapMenu.ZoomIn, eIcons16.Zoom_In, Keys.Control Or Keys.Add, "ZI", lClick, False, "", "", False)
+        _Bars.AddCheckButton(_ToolBar, "Aus der Karte herauszoomen", eMapMenu.ZoomOut, eIcons16.Zoom_Out, Keys.Control Or Keys.Subtract, "ZO", lClick, False, "", "", False)
         _Bars.AddCheckButton(_ToolBar, "Karte verschieben aktivieren", eMapMenu.Pan, eIcons16.DragHand16, Keys.None, "PA", lClick, True, "", "", False)
         _Bars.AddCheckButton(_ToolBar, "Elemente auswählen aktivieren", eMapMenu.Select, eIcons16.SelectObject16, Keys.None, "SE", lClick, False, "", "", False)
         _Bars.AddButton(_ToolBar, "Auf Fundpunkt zoomen", eMapMenu.ZoomFundpunkt, eIcons16.MapCenter16, Keys.None, "ZF", lClick, False, "", "", False)
         _Bars.AddButton(_ToolBar, "Auf Geometrieobjekte zoomen", eMapMenu.ZoomGeometries, eIcons16.MapVectorFit16, Keys.None, "ZG", lClick, False, "", "", False)
         _Bars.AddButton(_ToolBar, "Auf maximale Ausdehnung zoomen", eMapMenu.ZoomMaxExtent, eIcons16.MapMaxExtent16, Keys.None, "ZA", lClick, False, "", "", False)
-        _Bars.AddButton(_ToolBar, "Karte neu laden", eMapMenu.Reload, eIcons16.Refresh16, Keys.F5, "RE", lClick, True, "", "", False)
+        _Bars.AddButton(_ToolBar, "Karte neu laden", eMapMenu.Reload, eIcons16.Refresh, Keys.F5, "RE", lClick, True, "", "", False)
         _Bars.AddCheckButton(_ToolBar, "Geometriedaten anzeigen", eMapMenu.VectorVisible, eIcons16.MapVectorVisible16, Keys.None, "VE", lClick, True, "", "", False)
         _Bars.AddCheckButton(_ToolBar, "Polygone ausfüllen", eMapMenu.PolygonFill, eIcons16.MapVectorPolygonFill16, Keys.None, "PF", lClick, False, "", "", False)
         _Bars.AddCheckButton(_ToolBar, "Raster darstellen", eMapMenu.ShowRaster, eIcons16.PixelGrid16, Keys.None, "RA", lClick, False, "", "", False)
         _Bars.AddCheckButton(_ToolBar, "Kachelgrenzen darstellen", eMapMenu.ShowGrid, eIcons16.MapTileBorders16, Keys.None, "KG", lClick, False, "", "", False)
         _Bars.AddButton(_ToolBar, "Kartenbild speichern", eMapMenu.SavePicture, eIcons16.SaveImage16, Keys.None, "SP", lClick, False, "", "", False)
-        _Bars.AddButton(_ToolBar, "Kartendaten exportieren", eMapMenu.ExportJson, eIcons16.Export16, Keys.None, "EX", lClick, True, "", "", False)
-        _Bars.AddButton(_ToolBar, "Kartendaten importieren", eMapMenu.ImportJson, eIcons16.Import16, Keys.None, "IM", lClick, False, "", "", False)
+        _Bars.AddButton(_ToolBar, "Kartendaten exportieren", eMapMenu.ExportJson, eIcons16.Export, Keys.None, "EX", lClick, True, "", "", False)
+        _Bars.AddButton(_ToolBar, "Kartendaten importieren", eMapMenu.ImportJson, eIcons16.Import, Keys.None, "IM", lClick, False, "", "", False)
 
         Dim MapSub As BarSubItem = _Bars.AddSubMenu(_ToolBar, "Kartentyp", eMapMenu.MapType, "KT", True, "", "")
         Dim OverSub As BarSubItem = _Bars.AddSubMenu(_ToolBar, "Datenlayer", eMapMenu.Overlays, "DL", False, "", "")
@@ -413,12 +413,12 @@ Partial Public Class MapViewer
 
             ElseIf Speicher.Dialekt Is SqlDialekt.SqlServer Then
                 ' SQL Server
-                lIcon = eIcons16.DatabaseSQLServer16
+                lIcon = eIcons16.DataBase_SQLServer
                 sToolTipText = "SQL-Server Kartenspeicher"
 
             ElseIf Speicher.Dialekt Is SqlDialekt.Oracle Then
                 ' Oracle
-                lIcon = eIcons16.DatabaseOracle16
+                lIcon = eIcons16.DataBase_Oracle
                 sToolTipText = "Oracle Kartenspeicher"
 
             ElseIf Speicher.Dialekt Is SqlDialekt.PostgreSql Then

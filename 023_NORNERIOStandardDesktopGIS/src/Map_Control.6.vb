@@ -431,8 +431,8 @@ Partial Public Class Map_Control
 
                     ' The projection comes from the .prj beside the shapefile and replaces the one
                     ' set when opening.
-                    _CoordSys.FromESRIPRJFile(FileName)
-                    oFeatureSet.Projection = _CoordSys.ProjInfo
+                    CoordSys.FromESRIPRJFile(FileName)
+                    oFeatureSet.Projection = CoordSys.ProjInfo
 
                     oLayer = Map.Layers.Add(oFeatureSet)
 

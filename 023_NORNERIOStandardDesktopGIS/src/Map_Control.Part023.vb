@@ -74,6 +74,32 @@ Partial Public Class Map_Control
         RaiseEvent SelectionChanged()
     End Sub
 
+    ''' <summary>
+    ''' Finishes the line or polygon clicked on the map: measuring shows its size, drawing adds it to
+    ''' the digitised layer, cutting clips the selected features with it.
+    ''' </summary>
+    Private Sub Map_MouseDoubleClick(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Map.MouseDoubleClick
+        If e.Button <> MouseButtons.Left OrElse Not _MapUserDrawing Then Exit Sub
+        Dim aCoords = _MapUserPoints.Select(Function(p) Map.PixelToProj(p)).ToList()
+        Dim oGeometry As NetTopologySuite.Geometries.Geometry = Nothing
+        Select Case MapModus
+            Case eMapModus.DrawLine, eMapModus.MeasureLine, eMapModus.CutSelectedFeatures
+                If aCoords.Count >= 2 Then oGeometry = Factory.CreateLineString(aCoords.ToArray())
+            Case eMapModus.DrawPolygon, eMapModus.MeasurePolygon
+                If aCoords.Count >= 3 Then
+                    aCoords.Add(aCoords(0).Copy())
+                    oGeometry = Factory.CreatePolygon(aCoords.ToArray())
+                End If
+        End Select
+        _MapUserPoints.Clear()
+        Select Case If(oGeometry Is Nothing, 0, MapModus)
+            Case eMapModus.MeasureLine, eMapModus.MeasurePolygon : ShowMeasure(oGeometry)
+            Case eMapModus.DrawLine, eMapModus.DrawPolygon : If _DigitizationLayerKey <> "" Then AddFeature(_DigitizationLayerKey, oGeometry)
+            Case eMapModus.CutSelectedFeatures : SelectionClipFeatures(oGeometry)
+        End Select
+        Map.Invalidate()
+    End Sub
+
     Private Sub _ContextMenu_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles _ContextMenu.Opening
         e.Cancel = Map.Layers.Count = 0
     End Sub

@@ -110,7 +110,7 @@ Partial Class Map_DataTable
         Me.GridGrouping.MaxRowsFilterBar = 50000
         Me.GridGrouping.MultiSelect = True
         Me.GridGrouping.Name = "GridGrouping"
-        Me.GridGrouping.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.m
+        Me.GridGrouping.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.Medium
         Me.GridGrouping.RegistryName = ""
         Me.GridGrouping.RegistryType = ""
         Me.GridGrouping.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(221, Byte), Integer), CType(CType(252, Byte), Integer))

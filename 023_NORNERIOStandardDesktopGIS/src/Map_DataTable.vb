@@ -286,7 +286,7 @@ Public Class Map_DataTable
             With GridGrouping
                 'Datenquelle definieren (nur bei Bedarf neu festlegen)
                 .IsShowFilterBar = True
-                .FilterBarModus = GridGroupingEx.eFilterBarModus.TextFiltering
+                .FilterBarModus = GridGroupingEx.eFilterBarModus.Simple
                 ' Only applied when the source is set. Edit mode toggling with RefreshGrid(False)
                 ' switches editability through Appearance.AnyCell.ReadOnly instead.
                 .IsReadOnly = Not EditEnabled
@@ -308,7 +308,7 @@ Public Class Map_DataTable
                 .TableOptions.AllowSelection = GridSelectionFlags.Cell
                 .TableOptions.ListBoxSelectionCurrentCellOptions = GridListBoxSelectionCurrentCellOptions.MoveCurrentCellWithMouse
                 .TableOptions.ListBoxSelectionColorOptions = GridListBoxSelectionColorOptions.None
-                .TableOptions.ListBoxSelectionMode = SelectionMode.One
+                .TableOptions.ListBoxSelectionMode = System.Windows.Forms.SelectionMode.One
                 .Appearance.AnyCell.ReadOnly = False
             Else
 
@@ -317,7 +317,7 @@ Public Class Map_DataTable
                 .TableOptions.AllowSelection = GridSelectionFlags.None
                 .TableOptions.ListBoxSelectionCurrentCellOptions = GridListBoxSelectionCurrentCellOptions.None
                 .TableOptions.ListBoxSelectionColorOptions = GridListBoxSelectionColorOptions.ApplySelectionColor
-                .TableOptions.ListBoxSelectionMode = SelectionMode.MultiExtended
+                .TableOptions.ListBoxSelectionMode = System.Windows.Forms.SelectionMode.MultiExtended
                 .Appearance.AnyCell.ReadOnly = True
             End If
         End With

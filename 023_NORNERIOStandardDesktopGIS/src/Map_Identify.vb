@@ -101,12 +101,12 @@ Public Class Map_Identify
             .ShowItemToolTips = True
         End With
 
-        cc.AddToolStripMenuItem(_ContextMenu, cCMenu_List_CopyValue.ToString, "Kopieren", cCMenu_List_CopyValue, RS.GetImage(eIcons16.Copy), "Kopieren", 3, AddressOf Menu_Clicked, Keys.None)
+        cc.AddToolStripMenuItem(_ContextMenu, cCMenu_List_CopyValue.ToString, "Kopieren", cCMenu_List_CopyValue, RS.GetImage(eIcons16.Copy), "Kopieren", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
         cc.AddToolStripSeparator(_ContextMenu, cCMenu_List_MultiBaseCS_Seperator.ToString, cCMenu_List_MultiBaseCS_Seperator)
 
-        cc.AddToolStripMenuItem(_ContextMenu, cCMenu_List_ShowEingabe.ToString, "Eingabe-Ansicht", cCMenu_List_ShowEingabe, Nothing, "Eingabe-Ansicht", 1, AddressOf Menu_Clicked, Keys.None)
-        cc.AddToolStripMenuItem(_ContextMenu, cCMenu_List_ShowGroup.ToString, "Gruppenansicht", cCMenu_List_ShowGroup, Nothing, "Gruppenansicht", 1, AddressOf Menu_Clicked, Keys.None)
-        cc.AddToolStripMenuItem(_ContextMenu, cCMenu_List_ShowAddIn.ToString, "Im Zusatzmodul anzeigen", cCMenu_List_ShowAddIn, Nothing, "Im Zusatzmodul anzeigen", 1, AddressOf Menu_Clicked, Keys.None)
+        cc.AddToolStripMenuItem(_ContextMenu, cCMenu_List_ShowEingabe.ToString, "Eingabe-Ansicht", cCMenu_List_ShowEingabe, Nothing, "Eingabe-Ansicht", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+        cc.AddToolStripMenuItem(_ContextMenu, cCMenu_List_ShowGroup.ToString, "Gruppenansicht", cCMenu_List_ShowGroup, Nothing, "Gruppenansicht", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+        cc.AddToolStripMenuItem(_ContextMenu, cCMenu_List_ShowAddIn.ToString, "Im Zusatzmodul anzeigen", cCMenu_List_ShowAddIn, Nothing, "Im Zusatzmodul anzeigen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
         GridGrouping.ContextMenuStrip = _ContextMenu
     End Sub
@@ -226,7 +226,7 @@ Public Class Map_Identify
 
         With GridGrouping
             .IsShowFilterBar = False
-            .ShowRowHeaders = False
+            .TableOptions.ShowRowHeader = False
             .InternContextmenuOnHeaders_Enabled = True
             .InternContextmenuOnHeaders_ShowColumnSelector = False
             .InternContextmenuOnHeaders_ShowRemoveColumn = False

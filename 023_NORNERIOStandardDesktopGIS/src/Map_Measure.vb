@@ -145,7 +145,7 @@ Public Class Map_Measure
 
         With GridGrouping
             .IsShowFilterBar = False
-            .ShowRowHeaders = False
+            .TableOptions.ShowRowHeader = False
             .InternContextmenuOnHeaders_Enabled = True
             .InternContextmenuOnHeaders_ShowColumnSelector = False
             .InternContextmenuOnHeaders_ShowRemoveColumn = False

@@ -111,8 +111,10 @@ Namespace DevExpress.XtraEditors.Repository
         Friend Box As PictureBox
         Public Property ShowMenu As Boolean = True
 
+        Private _SizeMode As DevExpress.XtraEditors.Controls.PictureSizeMode
         Public Property SizeMode As DevExpress.XtraEditors.Controls.PictureSizeMode
             Get
+                If Box Is Nothing Then Return _SizeMode
                 Select Case Box.SizeMode
                     Case PictureBoxSizeMode.Zoom : Return DevExpress.XtraEditors.Controls.PictureSizeMode.Zoom
                     Case PictureBoxSizeMode.StretchImage : Return DevExpress.XtraEditors.Controls.PictureSizeMode.Stretch
@@ -120,6 +122,8 @@ Namespace DevExpress.XtraEditors.Repository
                 End Select
             End Get
             Set(value As DevExpress.XtraEditors.Controls.PictureSizeMode)
+                _SizeMode = value
+                If Box Is Nothing Then Return
                 Select Case value
                     Case DevExpress.XtraEditors.Controls.PictureSizeMode.Zoom, DevExpress.XtraEditors.Controls.PictureSizeMode.Squeeze
                         Box.SizeMode = PictureBoxSizeMode.Zoom

@@ -27,6 +27,7 @@ Namespace DotSpatial.Symbology
 
     ''' <summary>A map layer with the legend, visibility and selection bookkeeping every layer shares.</summary>
     Public MustInherit Class Layer
+        Inherits LegendItem
         Implements IMapLayer, IRenderable
 
         Private _parent As ILegendItem
@@ -43,9 +44,23 @@ Namespace DotSpatial.Symbology
         Public Event LayerSelected As EventHandler(Of LayerSelectedEventArgs) Implements ILayer.LayerSelected
         Public Event FinishedLoading As EventHandler Implements ILayer.FinishedLoading
 
-        Public Property Checked As Boolean = True Implements ISymbologyElement.Checked
+        Private Property ILegendItem_Checked As Boolean Implements ISymbologyElement.Checked
+            Get
+                Return Checked
+            End Get
+            Set(value As Boolean)
+                Checked = value
+            End Set
+        End Property
         Public Property ContextMenuItems As New List(Of SymbologyMenuItem) Implements ISymbologyElement.ContextMenuItems
-        Public Property LegendText As String = "" Implements ILegendItem.LegendText
+        Private Property ILegendItem_LegendText As String Implements ILegendItem.LegendText
+            Get
+                Return LegendText
+            End Get
+            Set(value As String)
+                LegendText = value
+            End Set
+        End Property
         Public Property LegendTextReadOnly As Boolean Implements ILegendItem.LegendTextReadOnly
         Public Property LegendItemVisible As Boolean = True Implements ILegendItem.LegendItemVisible
         Public Property IsExpanded As Boolean = True Implements ILegendItem.IsExpanded

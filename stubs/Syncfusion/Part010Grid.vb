@@ -1125,6 +1125,15 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
     ''' <summary>The grouping grid: a panel holding its table control, described by TableDescriptor.</summary>
     Partial Public Class GridGroupingControl
         Inherits UserControl
+        Implements ISupportInitialize
+
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+            BeginUpdate()
+        End Sub
+
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+            EndUpdate(True)
+        End Sub
         Private _Table As Table
         Private ReadOnly _TableControl As GridTableControl
         Private _TableModel As GridTableModel

@@ -160,12 +160,12 @@ Namespace DevEx
 			' Mode 1 is the default when nothing is saved. Valid values are 1–4 as added above.
 			cboSPAAuswertung_Modus.Value = _App.NetObjects.Registry.Get34uFormSetting(cApplicationName, cRegistryName, "AuswertungModus", 1)
 
-			Kopfschaltflaechen.Anlegen(grpOrte, _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Einschraenken_Filtern_FilterSetzen_16x16_7644), "Orte räumlich einschränken", cKnopfOrteFilter)
-			Kopfschaltflaechen.Anlegen(grpOrte, _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.HakenSetzen_AlleElementeAuwaehlen_16x16_7019), "Alle Orte auswählen", cKnopfOrteAlle)
-			Kopfschaltflaechen.Anlegen(grpOrte, _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.HakenEntfernen_AuswahlAufheben_16x16_7020), "Auswahl der Orte aufheben", cKnopfOrteKeine)
-			Kopfschaltflaechen.Anlegen(grpArten, _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Einschraenken_Filtern_FilterSetzen_16x16_7064), "Arten einschränken", cKnopfArtenFilter)
-			Kopfschaltflaechen.Anlegen(grpArten, _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.HakenSetzen_AlleElementeAuwaehlen_16x16_7019), "Alle Arten auswählen", cKnopfArtenAlle)
-			Kopfschaltflaechen.Anlegen(grpArten, _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.HakenEntfernen_AuswahlAufheben_16x16_7020), "Auswahl der Arten aufheben", cKnopfArtenKeine)
+			Kopfschaltflaechen.Anlegen(grpOrte, _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.FilterShape), "Orte räumlich einschränken", cKnopfOrteFilter)
+			Kopfschaltflaechen.Anlegen(grpOrte, _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Checkbox), "Alle Orte auswählen", cKnopfOrteAlle)
+			Kopfschaltflaechen.Anlegen(grpOrte, _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Checkbox_unchecked), "Auswahl der Orte aufheben", cKnopfOrteKeine)
+			Kopfschaltflaechen.Anlegen(grpArten, _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Filter), "Arten einschränken", cKnopfArtenFilter)
+			Kopfschaltflaechen.Anlegen(grpArten, _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Checkbox), "Alle Arten auswählen", cKnopfArtenAlle)
+			Kopfschaltflaechen.Anlegen(grpArten, _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Checkbox_unchecked), "Auswahl der Arten aufheben", cKnopfArtenKeine)
 
 			Fusszeile.Einrichten(lblOrteStatus)
 			Fusszeile.Einrichten(lblArtenStatus)
@@ -188,16 +188,16 @@ Namespace DevEx
 
 				_MenueOrte = New clsContextMenu
 				_ContextMenu_Orte = _MenueOrte.MenueAnlegen(Me)
-				_MenueOrte.EintragAnlegen(_ContextMenu_Orte, cMenu_Orte_SetFilter_File, "aus Geo-Datei", .RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Einschraenken_Filtern_FilterSetzen_16x16_7644), "Filter aus Geo-Datei festlegen", AddressOf Menu_Clicked)
-				_MenueOrte.EintragAnlegen(_ContextMenu_Orte, cMenu_Orte_SetFilter_GeoItem, "aus geographischem Element", .RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Feld_16x16_7280), "Filter aus geographischem Element festlegen", AddressOf Menu_Clicked)
-				_MenueOrte.EintragAnlegen(_ContextMenu_Orte, cMenu_Orte_SetFilter_Ortssuche, "aus gespeichertem Ort", .RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Suchen_Recherchieren_16x16_7125), "Filter aus gespeichertem Ort festlegen", AddressOf Menu_Clicked)
-				_MenueOrte.EintragAnlegen(_ContextMenu_Orte, cMenu_Orte_ClearFilter, "Filter entfernen", .RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.ClearFilter_16x16_7065), "Filter entfernen", AddressOf Menu_Clicked)
+				_MenueOrte.EintragAnlegen(_ContextMenu_Orte, cMenu_Orte_SetFilter_File, "aus Geo-Datei", .RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.FilterShape), "Filter aus Geo-Datei festlegen", AddressOf Menu_Clicked)
+				_MenueOrte.EintragAnlegen(_ContextMenu_Orte, cMenu_Orte_SetFilter_GeoItem, "aus geographischem Element", .RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Earth_2), "Filter aus geographischem Element festlegen", AddressOf Menu_Clicked)
+				_MenueOrte.EintragAnlegen(_ContextMenu_Orte, cMenu_Orte_SetFilter_Ortssuche, "aus gespeichertem Ort", .RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Globe_Yellow), "Filter aus gespeichertem Ort festlegen", AddressOf Menu_Clicked)
+				_MenueOrte.EintragAnlegen(_ContextMenu_Orte, cMenu_Orte_ClearFilter, "Filter entfernen", .RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.FilterDelete), "Filter entfernen", AddressOf Menu_Clicked)
 
 				_MenueArten = New clsContextMenu
 				_ContextMenu_Arten = _MenueArten.MenueAnlegen(Me)
 
-				_MenueArten.EintragAnlegen(_ContextMenu_Arten, cMenu_Arten_SetFilter_Artenattribute, "nach Artenattribut", .RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Einschraenken_Filtern_FilterSetzen_16x16_7064), "Filter nach Artenattribut", AddressOf Menu_Clicked)
-				_MenueArten.EintragAnlegen(_ContextMenu_Arten, cMenu_Arten_ClearFilter, "Filter entfernen", .RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.ClearFilter_16x16_7065), "Filter entfernen", AddressOf Menu_Clicked)
+				_MenueArten.EintragAnlegen(_ContextMenu_Arten, cMenu_Arten_SetFilter_Artenattribute, "nach Artenattribut", .RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Filter), "Filter nach Artenattribut", AddressOf Menu_Clicked)
+				_MenueArten.EintragAnlegen(_ContextMenu_Arten, cMenu_Arten_ClearFilter, "Filter entfernen", .RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.FilterDelete), "Filter entfernen", AddressOf Menu_Clicked)
 
 			End With
 		End Sub

@@ -193,9 +193,9 @@ Public Class frmAssiImportImages
         If _IsInit Then Exit Sub
         If _App Is Nothing Then Exit Sub
 
-        Kopfschaltflaechen.Anlegen(grpDateien, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.i7562), "Bilddateien hinzufügen", cKnopfAdd)
-        Kopfschaltflaechen.Anlegen(grpDateien, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.i7024), "Bilddateien entfernen", cKnopfDelete)
-        Kopfschaltflaechen.Anlegen(grpDateien, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.i7040), "Liste leeren", cKnopfTrash)
+        Kopfschaltflaechen.Anlegen(grpDateien, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Add_Blue_2019), "Bilddateien hinzufügen", cKnopfAdd)
+        Kopfschaltflaechen.Anlegen(grpDateien, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Delete), "Bilddateien entfernen", cKnopfDelete)
+        Kopfschaltflaechen.Anlegen(grpDateien, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Trash), "Liste leeren", cKnopfTrash)
 
         _Files.Clear()
         RefreshList()
@@ -209,7 +209,7 @@ Public Class frmAssiImportImages
         End With
 
         WizardControl.HilfeSichtbar = True
-        WizardControl.KopfsymbolSetzen(_App.NetObjects.RessourcenFiles.GetImage(eIcons32.i3068))
+        WizardControl.KopfsymbolSetzen(_App.NetObjects.RessourcenFiles.GetImage(eIcons32.Photo_Landscape))
 
         _IsInit = True
 

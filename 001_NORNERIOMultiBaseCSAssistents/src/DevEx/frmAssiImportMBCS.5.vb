@@ -367,9 +367,9 @@ Partial Public Class frmAssiImportMBCS
     ''' </summary>
     Private Sub KopfschaltflaechenBelegen()
         SymbolSetzen(Me.grpMasterData, "CheckAllStammdaten", eIcons16.CheckBoxChecked)
-        SymbolSetzen(Me.grpMasterData, "UncheckAllStammdaten", eIcons16.CheckBoxUnchecked)
+        SymbolSetzen(Me.grpMasterData, "UncheckAllStammdaten", eIcons16.Checkbox_unchecked)
         SymbolSetzen(Me.grpAenderungen, "CheckAllChanges", eIcons16.CheckBoxChecked)
-        SymbolSetzen(Me.grpAenderungen, "UncheckAllChanges", eIcons16.CheckBoxUnchecked)
+        SymbolSetzen(Me.grpAenderungen, "UncheckAllChanges", eIcons16.Checkbox_unchecked)
         SymbolSetzen(Me.grpFFHArten, "AddFFHArt", eIcons16.Table_InsertColumnRight)
         SymbolSetzen(Me.grpFFHArten, "RemoveFFHArt", eIcons16.Table_DeleteColumn)
         SymbolSetzen(Me.grpFFHArten, "ClearFFHArten", eIcons16.Clear)

@@ -315,12 +315,12 @@ Partial Public Class frmRingausgabe
             .FieldCaptions.Add("Beobachter_Alt", "Beobachter (Alt)")
         End With
         '
-        cmdBeringerAnsicht.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Icon_7165)
-        cmdZentraleAnsicht.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Icon_7165)
-        cmdBeringerVerloren.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Icon_7243)
-        cmdZentraleVerloren.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Icon_7243)
-        cmdBeringerClearFilter.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Icon_7065)
-        cmdZentraleClearFilter.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Icon_7065)
+        cmdBeringerAnsicht.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Summe)
+        cmdZentraleAnsicht.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Summe)
+        cmdBeringerVerloren.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Garbage_Error)
+        cmdZentraleVerloren.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Garbage_Error)
+        cmdBeringerClearFilter.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.FilterDelete)
+        cmdZentraleClearFilter.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.FilterDelete)
 
         ' Kontextmenü initialisieren:
         Call ContextMenu_Init()
@@ -388,12 +388,12 @@ Partial Public Class frmRingausgabe
             '
         End With
         '
-        _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenuLeft, cCMenu_CopyRingBereich_Zentrale.ToString, "Ringbereich kopieren", cCMenu_CopyRingBereich_Zentrale, _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Icon_7148), "Ringbereich kopieren", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
+        _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenuLeft, cCMenu_CopyRingBereich_Zentrale.ToString, "Ringbereich kopieren", cCMenu_CopyRingBereich_Zentrale, _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Copy), "Ringbereich kopieren", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
         _App.NetObjects.Controls.AddToolStripSeparator(_ContextMenuLeft, cCMenu_CopyRingBereich_Zentrale_Separator.ToString, Nothing)
         '
-        _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenuLeft, cCMenu_RingeAusgabe.ToString, "Ringe ausgeben", cCMenu_RingeAusgabe, _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Icon_7142), "Ringe ausgeben", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
-        _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenuLeft, cCMenu_RingeVerloren_Zentrale.ToString, "Ringe abschreiben", cCMenu_RingeVerloren_Zentrale, _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Icon_7243), "Ringe abschreiben", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
-        _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenuLeft, cCMenu_RingeGefunden_Zentrale.ToString, "Ringe wiederherstellen", cCMenu_RingeGefunden_Zentrale, _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Icon_7244), "Ringe wiederherstellen", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
+        _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenuLeft, cCMenu_RingeAusgabe.ToString, "Ringe ausgeben", cCMenu_RingeAusgabe, _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Arrow_Right_Blue), "Ringe ausgeben", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
+        _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenuLeft, cCMenu_RingeVerloren_Zentrale.ToString, "Ringe abschreiben", cCMenu_RingeVerloren_Zentrale, _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Garbage_Error), "Ringe abschreiben", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
+        _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenuLeft, cCMenu_RingeGefunden_Zentrale.ToString, "Ringe wiederherstellen", cCMenu_RingeGefunden_Zentrale, _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Garbage_OK), "Ringe wiederherstellen", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
         '
         GridGroupingZentrale.ContextMenuStrip = _ContextMenuLeft
 
@@ -408,13 +408,13 @@ Partial Public Class frmRingausgabe
             '
         End With
         '
-        _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenuRight, cCMenu_CopyRingbereich_Beringer.ToString, "Ringbereich kopieren", cCMenu_CopyRingbereich_Beringer, _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Icon_7148), "Ringbereich kopieren", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
+        _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenuRight, cCMenu_CopyRingbereich_Beringer.ToString, "Ringbereich kopieren", cCMenu_CopyRingbereich_Beringer, _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Copy), "Ringbereich kopieren", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
         _App.NetObjects.Controls.AddToolStripSeparator(_ContextMenuRight, cCMenu_CopyRingbereich_Beringer_Separator.ToString, Nothing)
         '
-        _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenuRight, cCMenu_RingeRueckgabe.ToString, "Ringe zurückgeben", cCMenu_RingeRueckgabe, _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Icon_7141), "Ringe zurückgeben", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
-        _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenuRight, cCMenu_RingeVerloren_Beringer.ToString, "Ringe abschreiben", cCMenu_RingeVerloren_Beringer, _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Icon_7243), "Ringe abschreiben", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
-        _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenuRight, cCMenu_RingeGefunden_Beringer.ToString, "Ringe wiederherstellen", cCMenu_RingeGefunden_Beringer, _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Icon_7244), "Ringe wiederherstellen", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
-        _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenuRight, cCMenu_RingeWeitergabe.ToString, "Ringe weitergeben", cCMenu_RingeWeitergabe, _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Icon_7242), "Ringe weitergeben", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
+        _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenuRight, cCMenu_RingeRueckgabe.ToString, "Ringe zurückgeben", cCMenu_RingeRueckgabe, _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Arrow_Left_Blue), "Ringe zurückgeben", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
+        _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenuRight, cCMenu_RingeVerloren_Beringer.ToString, "Ringe abschreiben", cCMenu_RingeVerloren_Beringer, _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Garbage_Error), "Ringe abschreiben", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
+        _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenuRight, cCMenu_RingeGefunden_Beringer.ToString, "Ringe wiederherstellen", cCMenu_RingeGefunden_Beringer, _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Garbage_OK), "Ringe wiederherstellen", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
+        _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenuRight, cCMenu_RingeWeitergabe.ToString, "Ringe weitergeben", cCMenu_RingeWeitergabe, _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.User_Into), "Ringe weitergeben", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
         '
         GridGroupingBeringer.ContextMenuStrip = _ContextMenuRight
 

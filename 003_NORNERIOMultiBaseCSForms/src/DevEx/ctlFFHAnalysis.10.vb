@@ -364,9 +364,9 @@ Partial Public Class ctlFFHAnalysis
         ' Images can only be set after CreateHeaderButtons has created the buttons.
         If cmdExportXLS Is Nothing Then Return
 
-        cmdExportXLS.ImageOptions.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.x16_7031)
-        cmdExportPDF.ImageOptions.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.x16_7194)
-        cmdExportImage.ImageOptions.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.x16_7047)
+        cmdExportXLS.ImageOptions.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Excel_xlsx)
+        cmdExportPDF.ImageOptions.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Export_PDF)
+        cmdExportImage.ImageOptions.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Photo_Landscape)
     End Sub
 #End Region
 

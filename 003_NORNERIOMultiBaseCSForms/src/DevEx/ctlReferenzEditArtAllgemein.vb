@@ -168,9 +168,9 @@ Public Class ctlReferenzEditArtAllgemein
         If _RefEditor Is Nothing Then Exit Sub
 
         With _App.NetObjects.RessourcenFiles
-            Sinnbild(cKnopf_Cancel) = .GetImage(eIcons16.delete_16x16_2)
+            Sinnbild(cKnopf_Cancel) = .GetImage(eIcons16.Delete)
             Sinnbild(cKnopf_Commit) = .GetImage(eIcons16.apply_16x16)
-            Sinnbild(cKnopf_Save) = .GetImage(eIcons16.save_16x16)
+            Sinnbild(cKnopf_Save) = .GetImage(eIcons16.Save)
         End With
 
         FillCombos()

@@ -198,10 +198,10 @@ Public Class ctlReferenzEditArtSteckbriefDetails
     Private Sub Kopfschaltflaechen_Init()
         With _App.NetObjects.RessourcenFiles
             Kopfschaltflaechen.Anlegen(Root, .GetImage(eIcons16.Incident_Add_16), "Detail hinzufügen", cKnopf_Add)
-            Kopfschaltflaechen.Anlegen(Root, .GetImage(eIcons16.Delete_16), "Ausgewählte Details entfernen", cKnopf_Remove)
+            Kopfschaltflaechen.Anlegen(Root, .GetImage(eIcons16.Delete), "Ausgewählte Details entfernen", cKnopf_Remove)
 
             Kopfschaltflaechen.Anlegen(Root, .GetImage(eIcons16.Commit_16), "Änderungen veröffentlichen", cKnopf_Commit)
-            Kopfschaltflaechen.Anlegen(Root, .GetImage(eIcons16.Cancel_16), "Änderungen verwerfen", cKnopf_Cancel)
+            Kopfschaltflaechen.Anlegen(Root, .GetImage(eIcons16.Cancel), "Änderungen verwerfen", cKnopf_Cancel)
             Kopfschaltflaechen.Anlegen(Root, .GetImage(eIcons16.Change_Log_16), "Änderungsprotokoll anzeigen", cKnopf_ShowLogs)
         End With
     End Sub
@@ -209,7 +209,7 @@ Public Class ctlReferenzEditArtSteckbriefDetails
         With _App.NetObjects.RessourcenFiles
             _ContextMenu_List = _MenuHelfer.MenueAnlegen(Me.GridGroupingEx)
             _MenuHelfer.EintragAnlegen(_ContextMenu_List, cCMenu_EditDetail, "Eintrag bearbeiten", .GetImage(eIcons16.Edit_16), "Eintrag bearbeiten...", AddressOf Menu_Clicked)
-            _MenuHelfer.EintragAnlegen(_ContextMenu_List, cCMenu_RemoveDetails, "Einträge entfernen", .GetImage(eIcons16.Delete_16), "Ausgewählte Einträge entfernen", AddressOf Menu_Clicked)
+            _MenuHelfer.EintragAnlegen(_ContextMenu_List, cCMenu_RemoveDetails, "Einträge entfernen", .GetImage(eIcons16.Delete), "Ausgewählte Einträge entfernen", AddressOf Menu_Clicked)
             _MenuHelfer.TrennerSetzen(0)
             _MenuHelfer.EintragAnlegen(_ContextMenu_List, cCMenu_Visible_On, "Sichtbarkeit einschalten", .GetImage(eIcons16.Checkmark_16), "Sichtbarkeit einschalten", AddressOf Menu_Clicked)
             _MenuHelfer.EintragAnlegen(_ContextMenu_List, cCMenu_Visible_Off, "Sichtbarkeit ausschalten", .GetImage(eIcons16.Inactive_16), "Sichtbarkeit ausschalten", AddressOf Menu_Clicked)

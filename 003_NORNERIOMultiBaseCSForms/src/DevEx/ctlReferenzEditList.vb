@@ -188,7 +188,7 @@ Public Class ctlReferenzEditList
 
 			_ContextMenu = _MenuHelfer.MenueAnlegen(GridGroupingEx)
 
-			_MenuHelfer.EintragAnlegen(_ContextMenu, cCMenu_CopyValue, "Kopieren", .GetImage(eIcons16.Copy16), "Kopieren", AddressOf Menu_Clicked)
+			_MenuHelfer.EintragAnlegen(_ContextMenu, cCMenu_CopyValue, "Kopieren", .GetImage(eIcons16.Copy), "Kopieren", AddressOf Menu_Clicked)
 			_MenuHelfer.TrennerSetzen(cCMenu_Seperator_CopyValue)
 
 			_MenuHelfer.EintragAnlegen(_ContextMenu, cCMenu_Add_Item, "Neuen Eintrag hinzufügen", .GetImage(eIcons16.Add16), "Neuen Eintrag hinzufügen...", AddressOf Menu_Clicked)
@@ -205,7 +205,7 @@ Public Class ctlReferenzEditList
 			For z As Integer = 1 To 7
 				MenuText = clsEnums.GetEnumDescription(CType(z, clsEnums.eKategorie))
 				MenuSubItem = _MenuHelfer.UntermenuAnlegen(MenuItem, cCMenu_Edit_Kategorie + z, MenuText, Nothing)
-				_MenuHelfer.EintragAnlegen(MenuSubItem, cCMenu_Edit_Kategorie_On + z, "einschalten", .GetImage(eIcons16.Checkbox16), "einschalten", AddressOf Menu_Clicked)
+				_MenuHelfer.EintragAnlegen(MenuSubItem, cCMenu_Edit_Kategorie_On + z, "einschalten", .GetImage(eIcons16.Checkbox), "einschalten", AddressOf Menu_Clicked)
 				_MenuHelfer.EintragAnlegen(MenuSubItem, cCMenu_Edit_Kategorie_Off + z, "ausschalten", .GetImage(eIcons16.CheckboxLeer16), "ausschalten", AddressOf Menu_Clicked)
 			Next
 
@@ -214,7 +214,7 @@ Public Class ctlReferenzEditList
 			For z As Integer = 1 To 15
 				MenuText = clsEnums.GetEnumDescription(CType(z, clsEnums.eAddInType))
 				MenuSubItem = _MenuHelfer.UntermenuAnlegen(MenuItem, cCMenu_Edit_Modul + z, MenuText, Nothing)
-				_MenuHelfer.EintragAnlegen(MenuSubItem, cCMenu_Edit_Modul_On + z, "einschalten", .GetImage(eIcons16.Checkbox16),
+				_MenuHelfer.EintragAnlegen(MenuSubItem, cCMenu_Edit_Modul_On + z, "einschalten", .GetImage(eIcons16.Checkbox),
 										   "einschalten", AddressOf Menu_Clicked)
 				_MenuHelfer.EintragAnlegen(MenuSubItem, cCMenu_Edit_Modul_Off + z, "ausschalten", .GetImage(eIcons16.CheckboxLeer16),
 										   "ausschalten", AddressOf Menu_Clicked)

@@ -245,10 +245,10 @@ Partial Public Class frmEditFischkataster
 
         ' The images are set after Kopfschaltflaechen_Init, because both buttons exist only from
         ' that point on.
-        _cmdFanglisteClear.ImageOptions.Image = Application.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.i7040)
+        _cmdFanglisteClear.ImageOptions.Image = Application.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Trash)
         _cmdFanglisteClear.Visible = True
 
-        _cmdLock.ImageOptions.Image = Application.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.i7127)
+        _cmdLock.ImageOptions.Image = Application.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Lock)
 
         _IsInit = True
     End Sub

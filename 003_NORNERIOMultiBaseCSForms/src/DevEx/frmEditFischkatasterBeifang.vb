@@ -289,7 +289,7 @@ Public Class frmEditFischkatasterBeifang
         _App.NetObjects.Controls.RestoreFormStatus(Me, _App.Version.AppTitle, cRegistryName, 800, 600, -1, -1,
             FormStartPosition.CenterScreen, FormWindowState.Normal)
 
-        _cmdLock.ImageOptions.Image = Application.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.close16)
+        _cmdLock.ImageOptions.Image = Application.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Close)
 
         _IsInit = True
     End Sub

@@ -989,8 +989,8 @@ Namespace DevEx
          _Ribbon.AddSmallButton(oGroup, "Filterkriterium löschen",
                                 cContextMenu_Item_Delete,
                                 0,
-                                eIcons16.Delete16,
-                                eIcons32.Delete32,
+                                eIcons16.Delete,
+                                eIcons32.Delete,
                                 "Löscht das ausgewählte Filterkriterium.",
                                 "Filterkriterium löschen",
                                 Keys.None,
@@ -1069,7 +1069,7 @@ Namespace DevEx
                                                  cCMenu_SQLSyntax,
                                                  0,
                                                  eIcons16.Database16,
-                                                 eIcons32.Database32,
+                                                 eIcons32.Database,
                                                  "Gibt an, ob das resultierende SQL-Statement angezeigt werden soll.",
                                                  "SQL-Syntax anzeigen",
                                                  Keys.None,
@@ -1084,8 +1084,8 @@ Namespace DevEx
          _Ribbon.AddBigButton(oGroup, "Filterdefinition" & vbNewLine & "speichern",
                                               cCMenu_FilterSpeichern,
                                               0,
-                                              eIcons16.Filter16,
-                                              eIcons32.Filter32,
+                                              eIcons16.Filter,
+                                              eIcons32.Filter,
                                               "Speichern Sie die erstellte Filterdefinition für die spätere Verwendung.",
                                               "Filterdefinition speichern",
                                               Keys.None,
@@ -1722,7 +1722,7 @@ Namespace DevEx
 
          ' Menueeinträge erzeugen
          _MenuHelferItems.EintragAnlegen(_ContextMenu_Items, cContextMenu_Item_Edit, "Filterkriterium bearbeiten", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.EditColumnValue16), "Filtereintrag bearbeiten", AddressOf Menu_Clicked)
-         _MenuHelferItems.EintragAnlegen(_ContextMenu_Items, cContextMenu_Item_Delete, "Filterkriterium löschen", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Delete16), "Ausgewählte Filtereinträge löschen", AddressOf Menu_Clicked)
+         _MenuHelferItems.EintragAnlegen(_ContextMenu_Items, cContextMenu_Item_Delete, "Filterkriterium löschen", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Delete), "Ausgewählte Filtereinträge löschen", AddressOf Menu_Clicked)
 
          _MenuHelferItems.TrennerSetzen(cContextMenu_Item_Separator)
 

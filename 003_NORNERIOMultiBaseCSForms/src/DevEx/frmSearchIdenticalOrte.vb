@@ -553,19 +553,19 @@ Public Class frmSearchIdenticalOrte
         With Result
             .ColorDepth = ColorDepth.Depth32Bit
             .ImageSize = New Size(19, 16)
-            .Images.Add("Folder_Yellow", Application.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons19.Folder_Yellow))
-            .Images.Add("Shape_Line", Application.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons19.Shape_Line))
-            .Images.Add("Shape_Polygon", Application.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons19.Shape_Polygon))
-            .Images.Add("Shape_Point", Application.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons19.Shape_Point))
-            .Images.Add("Shape_Unknown", Application.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons19.Shape))
-            .Images.Add("Folder_Green", Application.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons19.Folder_Blue))
-            .Images.Add("Folder_Gray", Application.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons19.Folder_Blank))
-            .Images.Add("Shape_Line_Gray", Application.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons19.Shape_Line_Cyan))
-            .Images.Add("Shape_Polygon_Gray", Application.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons19.Shape_Polygon_Cyan))
-            .Images.Add("Shape_Point_Gray", Application.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons19.Shape_Point_Cyan))
-            .Images.Add("Shape_Unknown_Gray", Application.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons19.Shape_Cyan))
-            .Images.Add("Data_Out", Application.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons19.Data_Out))
-            .Images.Add("Certificate", Application.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons19.Certificate))
+            .Images.Add("Folder_Yellow", Application.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons19.Folder_Yellow_19))
+            .Images.Add("Shape_Line", Application.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons19.Shape_Line_19))
+            .Images.Add("Shape_Polygon", Application.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons19.Shape_Polygon_19))
+            .Images.Add("Shape_Point", Application.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons19.Shape_Point_19))
+            .Images.Add("Shape_Unknown", Application.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons19.Shape_19))
+            .Images.Add("Folder_Green", Application.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons19.Folder_Blue_19))
+            .Images.Add("Folder_Gray", Application.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons19.Folder_Blank_19))
+            .Images.Add("Shape_Line_Gray", Application.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons19.Shape_Line_Cyan_19))
+            .Images.Add("Shape_Polygon_Gray", Application.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons19.Shape_Polygon_Cyan_19))
+            .Images.Add("Shape_Point_Gray", Application.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons19.Shape_Point_Cyan_19))
+            .Images.Add("Shape_Unknown_Gray", Application.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons19.Shape_Cyan_19))
+            .Images.Add("Data_Out", Application.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons19.Data_Out_19))
+            .Images.Add("Certificate", Application.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons19.Certificate_19))
         End With
         Return Result
     End Function

@@ -757,10 +757,10 @@ Namespace DevEx
 
             ' The filter group gets no fixed height; SetzeInhaltshoehen sizes it from
             ' Filter.GewuenschteHoehe.
-            _grpFilter = _AkkordeonHelfer.AddGruppe("BatBase Daten filtern", Filter, eIcons16.i7064, False, 0)
-            _grpDetails = _AkkordeonHelfer.AddGruppe("Details zur Beobachtung", PropertyGridEx, eIcons16.i7012, True, iInhHoehe)
-            _grpErrors = _AkkordeonHelfer.AddGruppe("Fehlerprotokoll", KorrekturInformationen_List, eIcons16.i7216, True, iInhHoehe)
-            _grpMap = _AkkordeonHelfer.AddGruppe("Karte", MapViewer, eIcons16.i7100, True, iInhHoehe)
+            _grpFilter = _AkkordeonHelfer.AddGruppe("BatBase Daten filtern", Filter, eIcons16.Filter, False, 0)
+            _grpDetails = _AkkordeonHelfer.AddGruppe("Details zur Beobachtung", PropertyGridEx, eIcons16.Index, True, iInhHoehe)
+            _grpErrors = _AkkordeonHelfer.AddGruppe("Fehlerprotokoll", KorrekturInformationen_List, eIcons16.Warning, True, iInhHoehe)
+            _grpMap = _AkkordeonHelfer.AddGruppe("Karte", MapViewer, eIcons16.Earth_View, True, iInhHoehe)
             CreateHeaderButtons()
             CreateBereichshoehen()
 
@@ -773,8 +773,8 @@ Namespace DevEx
 
             ' These buttons are wired here rather than by Handles, so cmdSetFilter_Click and
             ' cmdClearFilter_Click have no other caller in this class.
-            _AkkordeonHelfer.AddSmallButton(_grpFilter, "neuen Filter setzen", Guid.NewGuid, 0, eIcons16.i7064, Nothing, "Setzt den Filter mit den gewählten Werten", "Filter setzen", Nothing, "", ContextItemVisibility.Visible, True, AddressOf cmdSetFilter_Click)
-            _AkkordeonHelfer.AddSmallButton(_grpFilter, "vorhandenen Filter entfernen", Guid.NewGuid, 0, eIcons16.i7065, Nothing, "Entfernt den Filter und setzt alle Filterwerte zurück", "Filter entfernen", Nothing, "", ContextItemVisibility.Visible, True, AddressOf cmdClearFilter_Click)
+            _AkkordeonHelfer.AddSmallButton(_grpFilter, "neuen Filter setzen", Guid.NewGuid, 0, eIcons16.Filter, Nothing, "Setzt den Filter mit den gewählten Werten", "Filter setzen", Nothing, "", ContextItemVisibility.Visible, True, AddressOf cmdSetFilter_Click)
+            _AkkordeonHelfer.AddSmallButton(_grpFilter, "vorhandenen Filter entfernen", Guid.NewGuid, 0, eIcons16.FilterDelete, Nothing, "Entfernt den Filter und setzt alle Filterwerte zurück", "Filter entfernen", Nothing, "", ContextItemVisibility.Visible, True, AddressOf cmdClearFilter_Click)
         End Sub
 
         Private Sub CreateBereichshoehen()

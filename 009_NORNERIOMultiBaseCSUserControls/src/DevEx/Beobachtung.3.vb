@@ -79,7 +79,7 @@ Partial Public Class Beobachtung
         ' querie always holds the submenu that the following entries are added to. It is
         ' reassigned for the fields submenus, so an entry placed after a reassignment lands in the
         ' newer submenu.
-        Dim querie = _MenuHelferAllgemein.UntermenuAnlegen(_ContextMenu_Allgemein, cMenu_Allgemein_Copy, "Schlüsselwerte kopieren", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.copy16))
+        Dim querie = _MenuHelferAllgemein.UntermenuAnlegen(_ContextMenu_Allgemein, cMenu_Allgemein_Copy, "Schlüsselwerte kopieren", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Copy))
         _MenuHelferAllgemein.EintragAnlegen(querie, cMenu_Allgemein_CopyGUIDDaten, "GUID-Daten kopieren", Nothing, "GUID-Daten kopieren", AddressOf Menu_Clicked)
         _MenuHelferAllgemein.EintragAnlegen(querie, cMenu_Allgemein_CopyIDDaten, "ID-Daten kopieren", Nothing, "ID-Daten kopieren", AddressOf Menu_Clicked)
         _MenuHelferAllgemein.EintragAnlegen(querie, cMenu_Allgemein_CopyRingnummer, "Ringnummer kopieren", Nothing, "Ringnummer kopieren", AddressOf Menu_Clicked)
@@ -133,7 +133,7 @@ Partial Public Class Beobachtung
 
         _ContextMenu_Ort = _MenuHelferOrt.MenueAnlegen(Me)
 
-        _MenuHelferOrt.EintragAnlegen(_ContextMenu_Ort, cMenu_Ort_CoordsPaste, "Koordinate einfügen", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.copy16), "Fügt eine Koordinate aus der Zwischenablage in die Beobachtung ein.", AddressOf Menu_Clicked)
+        _MenuHelferOrt.EintragAnlegen(_ContextMenu_Ort, cMenu_Ort_CoordsPaste, "Koordinate einfügen", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Copy), "Fügt eine Koordinate aus der Zwischenablage in die Beobachtung ein.", AddressOf Menu_Clicked)
         _MenuHelferOrt.EintragAnlegen(_ContextMenu_Ort, cMenu_Ort_CalcHoehe, "Höhe ermitteln", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.altitude16), "Höhe ermitteln", AddressOf Menu_Clicked)
         _MenuHelferOrt.TrennerSetzen(0)
         _MenuHelferOrt.EintragAnlegen(_ContextMenu_Ort, cMenu_Ort_SaveOrt, "Ort speichern", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.apply_changes16), "Ort speichern", AddressOf Menu_Clicked)
@@ -154,7 +154,7 @@ Partial Public Class Beobachtung
 
         _ContextMenu_Art = _MenuHelferArt.MenueAnlegen(Me)
 
-        _MenuHelferArt.EintragAnlegen(_ContextMenu_Art, cMenu_Art_FilterArt, "Aktuelle Art filtern", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Filter16), "Aktuelle Art filtern", AddressOf Menu_Clicked)
+        _MenuHelferArt.EintragAnlegen(_ContextMenu_Art, cMenu_Art_FilterArt, "Aktuelle Art filtern", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Filter), "Aktuelle Art filtern", AddressOf Menu_Clicked)
         _MenuHelferArt.EintragAnlegen(_ContextMenu_Art, cMenu_Art_EditErfassungsname, "Erfassungsname bearbeiten", Nothing, "Erfassungsname bearbeiten", AddressOf Menu_Clicked)
         _MenuHelferArt.TrennerSetzen(0)
         _MenuHelferArt.EintragAnlegen(_ContextMenu_Art, cMenu_Art_ShowArtensteckbrief, "Artensteckbrief", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.stickbrief), "Artensteckbrief", AddressOf Menu_Clicked)

@@ -45,21 +45,21 @@ Partial Public Class FFHLRT_Bewertungen
         _ContextMenu_List = _MenuHelferList.MenueAnlegen(DataGrid_Bewertungen)
         ' The list menu needs _App for its icons, so it can only be built after InitControl has
         ' checked _App.
-        _MenuHelferList.EintragAnlegen(_ContextMenu_List, cCMenu_List_Edit_Arten, "Arten bearbeiten", _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.E7008), "Arten bearbeiten", AddressOf Menu_Clicked)
-        _MenuHelferList.EintragAnlegen(_ContextMenu_List, cCMenu_List_Edit_Group, "Gruppenbeobachtung bearbeiten", _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.E7117), "Gruppenbeobachtung bearbeiten", AddressOf Menu_Clicked)
-        _MenuHelferList.EintragAnlegen(_ContextMenu_List, cCMenu_List_Edit_Gutachterlich_Begruendung, "Begründung bearbeiten", _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.E7601), "Begründung für gutachterliche Bewertung bearbeiten", AddressOf Menu_Clicked)
-        _MenuHelferList.EintragAnlegen(_ContextMenu_List, cCMenu_List_Edit_Bemerkung, "Bemerkung bearbeiten", _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.E7161), "Bemerkung bearbeiten", AddressOf Menu_Clicked)
+        _MenuHelferList.EintragAnlegen(_ContextMenu_List, cCMenu_List_Edit_Arten, "Arten bearbeiten", _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.MultiBaseCS), "Arten bearbeiten", AddressOf Menu_Clicked)
+        _MenuHelferList.EintragAnlegen(_ContextMenu_List, cCMenu_List_Edit_Group, "Gruppenbeobachtung bearbeiten", _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.AddMore), "Gruppenbeobachtung bearbeiten", AddressOf Menu_Clicked)
+        _MenuHelferList.EintragAnlegen(_ContextMenu_List, cCMenu_List_Edit_Gutachterlich_Begruendung, "Begründung bearbeiten", _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.Document_Plain_Edit), "Begründung für gutachterliche Bewertung bearbeiten", AddressOf Menu_Clicked)
+        _MenuHelferList.EintragAnlegen(_ContextMenu_List, cCMenu_List_Edit_Bemerkung, "Bemerkung bearbeiten", _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.PinBoard), "Bemerkung bearbeiten", AddressOf Menu_Clicked)
         _MenuHelferList.EintragAnlegen(_ContextMenu_List, cCMenu_List_Show_ParameterInfos, "Merkmalsinformationen anzeigen", Nothing, "Merkmalsinformationen anzeigen", AddressOf Menu_Clicked)
         _MenuHelferList.EintragAnlegen(_ContextMenu_List, cCMenu_List_Show_ParameterBewertungsInfo, "Bewertungsinformationen anzeigen", Nothing, "Bewertungsinformationen anzeigen", AddressOf Menu_Clicked)
-        _MenuHelferList.EintragAnlegen(_ContextMenu_List, cCMenu_List_Show_Logs, "Änderungsprotokoll für das Merkmal anzeigen", _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.E7109), "Änderungsprotokoll für das Merkmal anzeigen", AddressOf Menu_Clicked)
-        _MenuHelferList.EintragAnlegen(_ContextMenu_List, cCMenu_List_Delete_Bewertung, "Daten zum Merkmal löschen", _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.E7024), "Daten zum Merkmal löschen", AddressOf Menu_Clicked)
+        _MenuHelferList.EintragAnlegen(_ContextMenu_List, cCMenu_List_Show_Logs, "Änderungsprotokoll für das Merkmal anzeigen", _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.Note), "Änderungsprotokoll für das Merkmal anzeigen", AddressOf Menu_Clicked)
+        _MenuHelferList.EintragAnlegen(_ContextMenu_List, cCMenu_List_Delete_Bewertung, "Daten zum Merkmal löschen", _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.Delete), "Daten zum Merkmal löschen", AddressOf Menu_Clicked)
 
         ' The grid shows this menu; without the assignment the entries above are never offered.
         DataGrid_Bewertungen.ContextMenuDev = _ContextMenu_List
 
         _ContextMenu_List_Gesamtbewertung = _MenuHelferList_Gesamtbewertung.MenueAnlegen(DataGrid_Gesamtbewertung)
         _ContextMenu_List_Gesamtbewertung = _MenuHelferList_Gesamtbewertung.MenueAnlegen(DataGrid_Gesamtbewertung)
-        _MenuHelferList_Gesamtbewertung.EintragAnlegen(_ContextMenu_List_Gesamtbewertung, cCMenu_List_Gesamtbewertung_Edit_Gutachterlich_Begruendung, "Begründung bearbeiten", _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.E7601), "Begründung für gutachterliche Bewertung bearbeiten", AddressOf Menu_Clicked)
+        _MenuHelferList_Gesamtbewertung.EintragAnlegen(_ContextMenu_List_Gesamtbewertung, cCMenu_List_Gesamtbewertung_Edit_Gutachterlich_Begruendung, "Begründung bearbeiten", _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.Document_Plain_Edit), "Begründung für gutachterliche Bewertung bearbeiten", AddressOf Menu_Clicked)
 
         DataGrid_Gesamtbewertung.ContextMenuDev = _ContextMenu_List_Gesamtbewertung
 

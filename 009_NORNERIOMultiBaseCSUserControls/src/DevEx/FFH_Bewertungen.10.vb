@@ -454,25 +454,25 @@ Weiter:
             If (cmdHasErrorsBewertungen Is Nothing) Then Exit Sub
 
             ' Bewertungsgruppe
-            cmdHasErrorsBewertungen.ImageOptions.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Warning16)
+            cmdHasErrorsBewertungen.ImageOptions.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Warning)
             cmdReload.ImageOptions.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Reset16)
-            cmdSave.ImageOptions.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Save16)
-            cmdCopy.ImageOptions.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Copy16)
+            cmdSave.ImageOptions.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Save)
+            cmdCopy.ImageOptions.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Copy)
             cmdOtherData.ImageOptions.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Forms16)
-            cmdEmptyData.ImageOptions.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Empty16)
+            cmdEmptyData.ImageOptions.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Empty)
             cmdZusatzinfos.ImageOptions.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Info16)
             cmdGesamtbewertungen.ImageOptions.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Selection16)
-            cmdParameterInfos.ImageOptions.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Help16)
+            cmdParameterInfos.ImageOptions.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Help)
 
             ' Gruppe Gesamtbewertung
             cmdAggregationBundesland.ImageOptions.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Selection16)
 
             ' Gruppe grpOrtsinfos
-            cmdHasErrorsOrt.ImageOptions.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Warning16)
+            cmdHasErrorsOrt.ImageOptions.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Warning)
             cmdShowMap.ImageOptions.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Map16)
             cmdEdit.ImageOptions.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Edit16)
             cmdAddBeobachtung.ImageOptions.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Anchestors16)
-            cmdShowPDF.ImageOptions.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.PDF16)
+            cmdShowPDF.ImageOptions.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.PDF)
 
         End Sub
 

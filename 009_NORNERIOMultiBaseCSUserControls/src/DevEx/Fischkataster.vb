@@ -590,13 +590,13 @@ Partial Public Class Fischkataster
       ' _LoadInProgress tells outside code that setup is running.
       _LoadInProgress = True
 
-      Kopfschaltflaechen.Knopf(grpDaten, cKnopf_Lock).ImageOptions.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.img7127)
-      Kopfschaltflaechen.Knopf(grpDaten, cKnopf_AufnahmeSearch).ImageOptions.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.img7060)
-      Kopfschaltflaechen.Knopf(grpDaten, cKnopf_OrtEdit).ImageOptions.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.img7059)
-      Kopfschaltflaechen.Knopf(grpDaten, cKnopf_OrtShowMap).ImageOptions.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.img7026)
-      Kopfschaltflaechen.Knopf(grpDaten, cKnopf_KarteVerorten).ImageOptions.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.img7597)
-      Kopfschaltflaechen.Knopf(grpDaten, cKnopf_Koordinatenassistent).ImageOptions.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.img7053)
-      Kopfschaltflaechen.Knopf(grpDaten, cKnopf_SaveData).ImageOptions.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.img7054)
+      Kopfschaltflaechen.Knopf(grpDaten, cKnopf_Lock).ImageOptions.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Lock)
+      Kopfschaltflaechen.Knopf(grpDaten, cKnopf_AufnahmeSearch).ImageOptions.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.FindDialog)
+      Kopfschaltflaechen.Knopf(grpDaten, cKnopf_OrtEdit).ImageOptions.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.PropertySheet)
+      Kopfschaltflaechen.Knopf(grpDaten, cKnopf_OrtShowMap).ImageOptions.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Earth_Location)
+      Kopfschaltflaechen.Knopf(grpDaten, cKnopf_KarteVerorten).ImageOptions.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.LocationPin)
+      Kopfschaltflaechen.Knopf(grpDaten, cKnopf_Koordinatenassistent).ImageOptions.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.MTBQ)
+      Kopfschaltflaechen.Knopf(grpDaten, cKnopf_SaveData).ImageOptions.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Save)
 
       Fangprotokoll.Application = _App
       RefreshDesign()

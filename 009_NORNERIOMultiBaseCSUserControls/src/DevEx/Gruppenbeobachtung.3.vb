@@ -424,46 +424,46 @@ Partial Public Class Gruppenbeobachtung
 
             ' ImageList entries are addressed by their position. Inserting, removing or reordering
             ' an image shifts the index of every later icon.
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.appbar_link_bad))
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.appbar_link_medium))
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.appbar_link_excellent))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.appbar_link_bad_19))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.appbar_link_medium_19))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.appbar_link_excellent_19))
 
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.appbar_date_checkmark))
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.appbar_date_question))
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.appbar_date_missing))
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.appbar_date_unknown))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.appbar_date_checkmark_19))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.appbar_date_question_19))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.appbar_date_missing_19))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.appbar_date_unknown_19))
 
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.appbar_book_open_questionmark))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.appbar_book_open_questionmark_19))
 
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.Appbar_Checkmark_box_check_red))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.Appbar_Checkmark_box_check_red_19))
 
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.Appbar_Category_Silikat))
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.Appbar_Category_Torf))
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.Appbar_Category_Mineralboden))
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.Appbar_Category_Genetikproben))
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.Appbar_Category_Sonstige))
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.Appbar_Category_Keine))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.Appbar_Category_Silikat_19))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.Appbar_Category_Torf_19))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.Appbar_Category_Mineralboden_19))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.Appbar_Category_Genetikproben_19))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.Appbar_Category_Sonstige_19))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.Appbar_Category_Keine_19))
 
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.Appbar_Zoom_In))
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.Appbar_Zoom_Out))
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.Appbar_Fullscreen))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.Appbar_Zoom_In_19))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.Appbar_Zoom_Out_19))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.Appbar_Fullscreen_19))
 
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.appbar_globe_star))
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.appbar_status_invoice_warning))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.appbar_globe_star_19))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.appbar_status_invoice_warning_19))
 
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.appbar_eye_error))
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.appbar_user_deny))
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.appbar_user_check))
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.appbar_eye_hide))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.appbar_eye_error_19))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.appbar_user_deny_19))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.appbar_user_check_19))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.appbar_eye_hide_19))
 
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.appbar_flag_wavy))
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.appbar_flag_bear))
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.appbar_tag))
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.appbar_warning))
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.appbar_warning_circle))
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.appbar_image))
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.appbar_camera))
-            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.appbar_eye))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.appbar_flag_wavy_19))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.appbar_flag_bear_19))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.appbar_tag_19))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.appbar_warning_19))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.appbar_warning_circle_19))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.appbar_image_19))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.appbar_camera_19))
+            .Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons19.appbar_eye_19))
 
         End With
 

@@ -116,8 +116,8 @@ Public Class Punkt_Info
         ' Without an application the icons stay empty and the grid is not made visible.
         If _App Is Nothing Then Exit Sub
         Dim ress As Standard.RessourcenFiles.clsRessourcen = _App.NetObjects.RessourcenFiles()
-        Kopfschaltflaechen.Knopf(Root, cKnopf_CopyData).ImageOptions.Image = ress.GetImage(Standard.RessourcenFiles.eIcons16._7148_Kopieren)
-        Kopfschaltflaechen.Knopf(Root, cKnopf_Close).ImageOptions.Image = ress.GetImage(Standard.RessourcenFiles.eIcons16._7005_Ausblenden)
+        Kopfschaltflaechen.Knopf(Root, cKnopf_CopyData).ImageOptions.Image = ress.GetImage(Standard.RessourcenFiles.eIcons16.Copy)
+        Kopfschaltflaechen.Knopf(Root, cKnopf_Close).ImageOptions.Image = ress.GetImage(Standard.RessourcenFiles.eIcons16.Close)
         ress = Nothing
         PropertyGridEx.Visible = True
     End Sub

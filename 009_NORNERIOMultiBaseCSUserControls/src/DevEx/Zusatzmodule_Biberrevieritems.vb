@@ -179,7 +179,7 @@ Public Class Zusatzmodule_Biberrevieritems
         _MenuHelfer.EintragAnlegen(_ContextMenu_DataGridView, cMenu_DataGrid_Ort_Show, "Biberrevierdetail in Karte anzeigen", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Fokus16), "Ort in Karte anzeigen", AddressOf Menu_Clicked)
         _MenuHelfer.EintragAnlegen(_ContextMenu_DataGridView, cMenu_DataGrid_EditItem, "Biberrevierdetail bearbeiten", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Bearbeiten16), "Öffnet den Dialog zum Bearbeiten des Biberrevierdetails.", AddressOf Menu_Clicked)
         _MenuHelfer.EintragAnlegen(_ContextMenu_DataGridView, cMenu_DataGrid_Ort_Edit, "Biberrevierdetail (Ort) bearbeiten", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Bearbeiten16), "Öffnet den Dialog zum Bearbeiten des Ortes.", AddressOf Menu_Clicked)
-        _MenuHelfer.EintragAnlegen(_ContextMenu_DataGridView, cMenu_DataGrid_Ort_Delete, "Biberrevierdetail löschen", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Delete16), "Löscht das Biberrevierdetail aus der Datenbank.", AddressOf Menu_Clicked)
+        _MenuHelfer.EintragAnlegen(_ContextMenu_DataGridView, cMenu_DataGrid_Ort_Delete, "Biberrevierdetail löschen", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Delete), "Löscht das Biberrevierdetail aus der Datenbank.", AddressOf Menu_Clicked)
         _MenuHelfer.TrennerSetzen(0)
 
         _MenuHelfer.EintragAnlegen(_ContextMenu_DataGridView, cMenu_DataGrid_Ort_CopyGeometrie, "Geometrie kopieren", Nothing, "Geometrie kopieren", AddressOf Menu_Clicked)
@@ -285,11 +285,11 @@ Public Class Zusatzmodule_Biberrevieritems
         With ImageListShape
             .ColorDepth = ColorDepth.Depth32Bit
             .ImageSize = New Drawing.Size(19, 16)
-            .Images.Add("Folder", _App.NetObjects.RessourcenFiles.GetImage(eIcons19.Folder19))
-            .Images.Add("Linie", _App.NetObjects.RessourcenFiles.GetImage(eIcons19.Line19))
-            .Images.Add("Polygon", _App.NetObjects.RessourcenFiles.GetImage(eIcons19.Polygon19))
-            .Images.Add("Punkt", _App.NetObjects.RessourcenFiles.GetImage(eIcons19.Point19))
-            .Images.Add("Unbekannt", _App.NetObjects.RessourcenFiles.GetImage(eIcons19.Bilder))
+            .Images.Add("Folder", _App.NetObjects.RessourcenFiles.GetImage(eIcons19.Folder19_19))
+            .Images.Add("Linie", _App.NetObjects.RessourcenFiles.GetImage(eIcons19.Line19_19))
+            .Images.Add("Polygon", _App.NetObjects.RessourcenFiles.GetImage(eIcons19.Polygon19_19))
+            .Images.Add("Punkt", _App.NetObjects.RessourcenFiles.GetImage(eIcons19.Point19_19))
+            .Images.Add("Unbekannt", _App.NetObjects.RessourcenFiles.GetImage(eIcons19.Bilder_19))
         End With
         Return ImageListShape
     End Function

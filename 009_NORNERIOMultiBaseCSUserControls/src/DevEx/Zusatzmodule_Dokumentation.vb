@@ -137,10 +137,10 @@ Public Class Zusatzmodule_Dokumentation : Inherits NORNERIO.Standard.Controls.De
 	Private Sub CreateContextMenu()
 		If _App Is Nothing Then Return
 		_ContextMenu_DataGridView = _MenuHelfer.MenueAnlegen(GridGroupingControl)
-		_MenuHelfer.EintragAnlegen(_ContextMenu_DataGridView, cMenu_DataGrid_AddItem, "Eintrag hinzufügen", _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.New_16x16_7562), "Eintrag hinzufügen", AddressOf Menu_Clicked)
-		_MenuHelfer.EintragAnlegen(_ContextMenu_DataGridView, cMenu_DataGrid_EditItem, "Eintrag bearbeiten", _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Status_7198), "Eintrag bearbeiten", AddressOf Menu_Clicked)
-		_MenuHelfer.EintragAnlegen(_ContextMenu_DataGridView, cMenu_DataGrid_Ort_Show, "Ort in Karte anzeigen", _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Show_7026), "Ort in Karte anzeigen", AddressOf Menu_Clicked)
-		_MenuHelfer.EintragAnlegen(_ContextMenu_DataGridView, cMenu_DataGrid_Ort_Edit, "Ort bearbeiten", _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Bearbeiten_7059), "Öffnet den Dialog zum Bearbeiten des Ortes.", AddressOf Menu_Clicked)
+		_MenuHelfer.EintragAnlegen(_ContextMenu_DataGridView, cMenu_DataGrid_AddItem, "Eintrag hinzufügen", _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Add_Blue_2019), "Eintrag hinzufügen", AddressOf Menu_Clicked)
+		_MenuHelfer.EintragAnlegen(_ContextMenu_DataGridView, cMenu_DataGrid_EditItem, "Eintrag bearbeiten", _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Pencil), "Eintrag bearbeiten", AddressOf Menu_Clicked)
+		_MenuHelfer.EintragAnlegen(_ContextMenu_DataGridView, cMenu_DataGrid_Ort_Show, "Ort in Karte anzeigen", _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Earth_Location), "Ort in Karte anzeigen", AddressOf Menu_Clicked)
+		_MenuHelfer.EintragAnlegen(_ContextMenu_DataGridView, cMenu_DataGrid_Ort_Edit, "Ort bearbeiten", _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.PropertySheet), "Öffnet den Dialog zum Bearbeiten des Ortes.", AddressOf Menu_Clicked)
 		GridGroupingControl.ContextMenuDev = _ContextMenu_DataGridView
 	End Sub
 

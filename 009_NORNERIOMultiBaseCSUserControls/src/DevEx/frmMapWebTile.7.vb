@@ -76,13 +76,13 @@ Partial Public Class frmMapWebTile
 
         If WMS Then
             ' WMS
-            StatusBild(eBars.LetzteURL, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Server_TS_Uri_16x16_7505)) ' Server_TS_Uri_16x16.png
+            StatusBild(eBars.LetzteURL, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Webserver)) ' Server_TS_Uri_16x16.png
             StatusHinweis(eBars.LetzteURL, "WMS-Dienst",
                           "Das Kartenbild wird bei jedem Ausschnitt neu vom Dienst gezeichnet." & Environment.NewLine &
                           "Anklicken zeigt die zuletzt aufgerufene Adresse.")
         Else
             ' TMS Kachel
-            StatusBild(eBars.LetzteURL, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.sitemap_Catch_14x14_7646)) '--> Webserver_Cache_SitemapGrid_16x16.png'
+            StatusBild(eBars.LetzteURL, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Table_View)) '--> Webserver_Cache_SitemapGrid_16x16.png'
             StatusHinweis(eBars.LetzteURL, "Kacheldienst",
                           "Die Karte wird aus vorgefertigten Bildern zusammengesetzt: " & MapControl.SichtbareKacheln.ToString & " Kacheln auf der Fläche." & Environment.NewLine &
                           "Anklicken zeigt die Einzelheiten.")

@@ -378,14 +378,14 @@ Partial Public Class frmSearchArt
         With _ImageList_KategorieIcons
             .ImageSize = New Size(19, 16)
             .ColorDepth = ColorDepth.Depth32Bit
-            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Artsuche_Monitor))
-            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Artsuche_Pflanze))
-            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Artsuche_Tier))
-            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Artsuche_Biotope))
-            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Artsuche_Biotoptypen))
-            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Artsuche_Gruppe))
-            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Artsuche_BiotopFFH))
-            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Artsuche_FFH_kurz))
+            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Artsuche_Monitor_19))
+            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Artsuche_Pflanze_19))
+            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Artsuche_Tier_19))
+            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Artsuche_Biotope_19))
+            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Artsuche_Biotoptypen_19))
+            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Artsuche_Gruppe_19))
+            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Artsuche_BiotopFFH_19))
+            .Images.Add(Application.NetObjects.RessourcenFiles.GetImage(eIcons19.Artsuche_FFH_kurz_19))
         End With
 
         ' Defaults are used when nothing is stored: 800 x 550, centred, -1 meaning no saved

@@ -538,11 +538,11 @@ Public Class frmSearchOrte
         With list
             .ColorDepth = System.Windows.Forms.ColorDepth.Depth32Bit
             .ImageSize = New Size(19, 16)
-            .Images.Add("Folder", _App.NetObjects.RessourcenFiles.GetImage(eIcons19.BsFeatureClassBig_)) '0
-            .Images.Add("Linie", _App.NetObjects.RessourcenFiles.GetImage(eIcons19.BsLineBig_)) '1
-            .Images.Add("Polygon", _App.NetObjects.RessourcenFiles.GetImage(eIcons19.BsPolygonBig_)) '2
-            .Images.Add("Punkt", _App.NetObjects.RessourcenFiles.GetImage(eIcons19.BsPointBig_)) '3
-            .Images.Add("Unbekannt", _App.NetObjects.RessourcenFiles.GetImage(eIcons19.BsUnknownBig_)) '4
+            .Images.Add("Folder", _App.NetObjects.RessourcenFiles.GetImage(eIcons19.BsFeatureClassBig__19)) '0
+            .Images.Add("Linie", _App.NetObjects.RessourcenFiles.GetImage(eIcons19.BsLineBig__19)) '1
+            .Images.Add("Polygon", _App.NetObjects.RessourcenFiles.GetImage(eIcons19.BsPolygonBig__19)) '2
+            .Images.Add("Punkt", _App.NetObjects.RessourcenFiles.GetImage(eIcons19.BsPointBig__19)) '3
+            .Images.Add("Unbekannt", _App.NetObjects.RessourcenFiles.GetImage(eIcons19.BsUnknownBig__19)) '4
         End With
         Return list
     End Function

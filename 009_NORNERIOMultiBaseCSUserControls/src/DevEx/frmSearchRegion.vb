@@ -120,7 +120,7 @@ Namespace DevEx
       With Application.NetObjects.RessourcenFiles
         Kopfschaltflaechen.Anlegen(Root, .GetImage(eIcons16.ListeBullets16), "Listenansicht anzeigen", cKnopf_Liste)
         Kopfschaltflaechen.Anlegen(Root, .GetImage(eIcons16.Hierarchy16), "Baumansicht anzeigen", cKnopf_Baum)
-        Kopfschaltflaechen.Anlegen(Root, .GetImage(eIcons16.Refresh16), "Ansicht aktualisieren", cKnopf_Aktualisieren)
+        Kopfschaltflaechen.Anlegen(Root, .GetImage(eIcons16.Refresh), "Ansicht aktualisieren", cKnopf_Aktualisieren)
       End With
     End Sub
 
@@ -286,7 +286,7 @@ Namespace DevEx
       With ImageList
         .ColorDepth = ColorDepth.Depth32Bit
         .ImageSize = New Size(16, 16)
-        .Images.Add(cBild_Ordner, RessourcenFiles.GetImage(eIcons16.Folder16))
+        .Images.Add(cBild_Ordner, RessourcenFiles.GetImage(eIcons16.Folder))
       End With
 
       With trvRegionen

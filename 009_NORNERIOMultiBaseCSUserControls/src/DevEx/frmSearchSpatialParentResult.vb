@@ -183,20 +183,20 @@ Public Class frmSearchSpatialParentResult
             .ColorDepth = ColorDepth.Depth32Bit
             ' Width 19 matches the eIcons19 images added below.
             .ImageSize = New Size(19, 16)
-            .Images.Add("Folder_Yellow", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.icoFolder_Yellow_16x16))
-            .Images.Add("Shape_Line", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.icoLine_Black))
-            .Images.Add("Shape_Polygon", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.icoPolygon_Black))
+            .Images.Add("Folder_Yellow", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.icoFolder_Yellow_16x16_19))
+            .Images.Add("Shape_Line", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.icoLine_Black_19))
+            .Images.Add("Shape_Polygon", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.icoPolygon_Black_19))
 
-            .Images.Add("Shape_Point", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.icoPoint_Black))
-            .Images.Add("Shape_Unknown", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.icoShapeUnknown))
-            .Images.Add("Folder_Green", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.icoFolder_Green_16x16))
-            .Images.Add("Folder_Gray", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.icoFolder_Gray_16x16))
-            .Images.Add("Shape_Line_Gray", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.icoLine_Gray))
-            .Images.Add("Shape_Polygon_Gray", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.icoPolygon_Gray))
-            .Images.Add("Shape_Point_Gray", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.icoPoint_Gray))
-            .Images.Add("Shape_Unknown_Gray", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.icoShapeUnknown_Gray))
-            .Images.Add("Data_Out", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.icoRGeolocation_16x16))
-            .Images.Add("Certificate", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.icoCertify_16x16))
+            .Images.Add("Shape_Point", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.icoPoint_Black_19))
+            .Images.Add("Shape_Unknown", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.icoShapeUnknown_19))
+            .Images.Add("Folder_Green", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.icoFolder_Green_16x16_19))
+            .Images.Add("Folder_Gray", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.icoFolder_Gray_16x16_19))
+            .Images.Add("Shape_Line_Gray", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.icoLine_Gray_19))
+            .Images.Add("Shape_Polygon_Gray", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.icoPolygon_Gray_19))
+            .Images.Add("Shape_Point_Gray", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.icoPoint_Gray_19))
+            .Images.Add("Shape_Unknown_Gray", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.icoShapeUnknown_Gray_19))
+            .Images.Add("Data_Out", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.icoRGeolocation_16x16_19))
+            .Images.Add("Certificate", Application.NetObjects.RessourcenFiles.GetImage(eIcons19.icoCertify_16x16_19))
         End With
 
         Return oImageList

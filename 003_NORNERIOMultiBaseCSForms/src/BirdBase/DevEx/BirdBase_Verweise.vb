@@ -230,8 +230,8 @@ Public Class BirdBase_Verweise
         _BildlisteVerweise = New ImageList
         ' Each image added below is requested at 19 x 16 to match this list size.
         _BildlisteVerweise.ImageSize = New Size(19, 16)
-        _BildlisteVerweise.Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons16.Icon_Pixelart_7143, 19, 16, New Point(3, 0)))
-        _BildlisteVerweise.Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons16.Icon_Pixelart_7023, 19, 16, New Point(3, 0)))
+        _BildlisteVerweise.Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons16.Information_2, 19, 16, New Point(3, 0)))
+        _BildlisteVerweise.Images.Add(_App.NetObjects.RessourcenFiles.GetImage(eIcons16.Data, 19, 16, New Point(3, 0)))
         Gitter.SpalteBildliste("RingnummerText") = _BildlisteVerweise
 
         ' Only the edit dialog gets column selection, header menus and a saved layout under
@@ -318,11 +318,11 @@ Public Class BirdBase_Verweise
         ' Application is set repeatedly.
         If _cmdOhneDoppelte IsNot Nothing Then Exit Sub
 
-        _cmdOhneDoppelte = NeuerKopfknopf("Mehrfach vorhandene Verweise ausblenden", eIcons16.Icon_Pixelart_7090)
-        _cmdAnlegen = NeuerKopfknopf("Nestverweis anlegen", eIcons16.Icon_Pixelart_7503)
-        _cmdInfo = NeuerKopfknopf("Nesteintrag ansehen", eIcons16.Icon_Pixelart_7502)
-        _cmdAuswahl = NeuerKopfknopf("Nest auswählen", eIcons16.Icon_Pixelart_7501)
-        _cmdEntfernen = NeuerKopfknopf("Gewählte Verweise entfernen", eIcons16.Icon_Pixelart_7024)
+        _cmdOhneDoppelte = NeuerKopfknopf("Mehrfach vorhandene Verweise ausblenden", eIcons16.DuplicateSearch)
+        _cmdAnlegen = NeuerKopfknopf("Nestverweis anlegen", eIcons16.Add_Create)
+        _cmdInfo = NeuerKopfknopf("Nesteintrag ansehen", eIcons16.Add_Info)
+        _cmdAuswahl = NeuerKopfknopf("Nest auswählen", eIcons16.Add_Database)
+        _cmdEntfernen = NeuerKopfknopf("Gewählte Verweise entfernen", eIcons16.Delete)
 
         ' Any existing custom buttons are removed first, so the header holds exactly these five in
         ' this order.

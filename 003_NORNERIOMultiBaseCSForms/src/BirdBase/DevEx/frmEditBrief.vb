@@ -136,9 +136,9 @@ Public Class frmEditBrief
         Standard.Controls.DevEx.Kopfschaltflaechen.Anlegen(Root, Res.GetImage(Standard.RessourcenFiles.eIcons16.pfeil_nach_oben_16x16), "Textbaustein nach oben schieben", cKnopfHoch)
         Standard.Controls.DevEx.Kopfschaltflaechen.Anlegen(Root, Res.GetImage(Standard.RessourcenFiles.eIcons16.pfeil_nach_unten_16x16), "Textbaustein nach unten schieben", cKnopfRunter)
 
-        Standard.Controls.DevEx.Kopfschaltflaechen.AnlegenUmschalter(Root, Res.GetImage(Standard.RessourcenFiles.eIcons16.FontBold_16x16), "Textbaustein fett ausgeben", cKnopfFett)
-        Standard.Controls.DevEx.Kopfschaltflaechen.AnlegenUmschalter(Root, Res.GetImage(Standard.RessourcenFiles.eIcons16.FontItalic_16x16), "Textbaustein kursiv ausgeben", cKnopfKursiv)
-        Standard.Controls.DevEx.Kopfschaltflaechen.AnlegenUmschalter(Root, Res.GetImage(Standard.RessourcenFiles.eIcons16.FontUnderline_16x16), "Textbaustein unterstrichen ausgeben", cKnopfUnterstrichen)
+        Standard.Controls.DevEx.Kopfschaltflaechen.AnlegenUmschalter(Root, Res.GetImage(Standard.RessourcenFiles.eIcons16.Font_Bold), "Textbaustein fett ausgeben", cKnopfFett)
+        Standard.Controls.DevEx.Kopfschaltflaechen.AnlegenUmschalter(Root, Res.GetImage(Standard.RessourcenFiles.eIcons16.Font_Italic), "Textbaustein kursiv ausgeben", cKnopfKursiv)
+        Standard.Controls.DevEx.Kopfschaltflaechen.AnlegenUmschalter(Root, Res.GetImage(Standard.RessourcenFiles.eIcons16.Font_Underline), "Textbaustein unterstrichen ausgeben", cKnopfUnterstrichen)
 
         Standard.Controls.DevEx.Kopfschaltflaechen.Anlegen(Root, Res.GetImage(Standard.RessourcenFiles.eIcons16.Language), "Sprache auswaehlen", cKnopfSprache)
     End Sub

@@ -899,7 +899,7 @@ Public Class frmSearchRing
 #End Region
 
     Private Sub KopfschaltflaecheEinrichten()
-        Kopfschaltflaechen.Anlegen(Root, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Filter_16x16), "Optionen der Suche", cKnopfMenue)
+        Kopfschaltflaechen.Anlegen(Root, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Filter), "Optionen der Suche", cKnopfMenue)
     End Sub
 
     Private Sub Root_CustomButtonClick(sender As Object, e As BaseButtonEventArgs) Handles Root.CustomButtonClick

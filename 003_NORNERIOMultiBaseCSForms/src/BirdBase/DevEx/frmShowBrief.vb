@@ -231,8 +231,8 @@ Public Class frmShowBrief
                              "E-Mail erzeugen und im Outlook anzeigen.", "E-Mail erzeugen und anzeigen",
                              Keys.Control Or Keys.S, "", BarItemVisibility.Always, True, AddressOf Ribbon_Clicked, True)
 
-        _Ribbon.AddBigButton(oGroup, "Brief als PDF speichern", cMenu_PDF_Save, 0, Standard.RessourcenFiles.eIcons16.Save_As,
-                             Standard.RessourcenFiles.eIcons32.Save_as,
+        _Ribbon.AddBigButton(oGroup, "Brief als PDF speichern", cMenu_PDF_Save, 0, Standard.RessourcenFiles.eIcons16.SaveAs,
+                             Standard.RessourcenFiles.eIcons32.SaveAs,
                              "Speichert den aktuellen Brief als PDF-Datei.", "Brief als PDF-Datei speichern",
                              Nothing, "", BarItemVisibility.Always, True, AddressOf Ribbon_Clicked, False)
 

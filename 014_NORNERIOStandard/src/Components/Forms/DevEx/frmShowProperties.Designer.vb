@@ -1,6 +1,6 @@
 Namespace Components.Forms.DevEx
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
-Public Class frmShowProperties
+Partial Public Class frmShowProperties
     Inherits NORNERIO.Standard.Controls.DevEx.frmBase
 
     'Das Formular überschreibt den Löschvorgang, um die Komponentenliste zu bereinigen.
