@@ -662,4 +662,83 @@ Public Class Part010Tests
         End Try
     End Sub
 
+    ' Job: a filter typed into the SQL editor of the filter bar is applied with Enter; the typed
+    ' "=>" is turned into ">=" and the host gets the condition without WHERE.
+    <Fact>
+    Public Sub FilterBar_EnterAppliesTypedFilter()
+        Dim fb As New FilterBar With {.IsUseEditControl = True}
+        Using f = Auf(fb)
+            Dim angewendet As String = Nothing
+            AddHandler fb.ApplyFilterClicked, Sub(t) angewendet = t
+            Dim ed = DirectCast(Mitglied(fb, "EditControl"), Syncfusion.Windows.Forms.Edit.EditControl)
+            fb.FilterText = "WHERE Jahr "
+            ed.SelectionStart = ed.TextLength
+            ed.AppendText("=>")
+            ed.AppendText(" 2000")
+            Application.DoEvents()
+            GetType(Control).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(ed, {New KeyEventArgs(Keys.Enter)})
+            Assert.Equal("Jahr >= 2000", angewendet)
+        End Using
+    End Sub
+
+    ' Job: the chart shows a series: its bars are drawn in the series colour into the saved
+    ' picture, and the labels of the horizontal axis go through BeschriftungFormatieren.
+    <Fact>
+    Public Sub ChartEx_ShowsSeriesInSavedPicture()
+        Dim ch As New DevEx.ChartEx With {.Size = New Size(400, 300)}
+        Dim png = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".png")
+        Using f = Auf(ch)
+            Dim waagerecht As Integer = 0
+            AddHandler ch.BeschriftungFormatieren, Sub(w As Double, IsW As Boolean, IsP As Boolean, ByRef b As String)
+                                                       If IsW AndAlso IsP Then waagerecht += 1 : b = "K" & w
+                                                   End Sub
+            Dim s = ch.SerieHinzufuegen("Anzahl")
+            s.Points.Add(New DevExpress.XtraCharts.SeriesPoint(1, 5.0))
+            s.Points.Add(New DevExpress.XtraCharts.SeriesPoint(2, 8.0))
+            ch.SerieFarbenSetzen(0, Color.FromArgb(200, 30, 30), Color.Transparent, 0)
+            ch.AchseWaagerechtTitel = "Länge (cm)"
+            ch.Neuaufbau()
+            Try
+                Assert.True(ch.BildSpeichern(png))
+                Using b As New Bitmap(png)
+                    Dim rot As Integer = 0
+                    For x = 0 To b.Width - 1 Step 2
+                        For y = 0 To b.Height - 1 Step 2
+                            If b.GetPixel(x, y).ToArgb() = Color.FromArgb(200, 30, 30).ToArgb() Then rot += 1
+                        Next
+                    Next
+                    Assert.True(rot > 100, "bars drawn: " & rot)
+                End Using
+                Assert.True(waagerecht >= 2)
+                Assert.Equal("Länge (cm)", ch.AchseWaagerechtTitel)
+            Finally
+                File.Delete(png)
+            End Try
+        End Using
+    End Sub
+
+    ' Job: the file explorer opens a folder, goes into a subfolder and back; a missing folder
+    ' is refused.
+    <Fact>
+    Public Sub DateiExplorer_NavigatesAndGoesBack()
+        Dim wurzel = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        Dim unter = Path.Combine(wurzel, "Unter")
+        Directory.CreateDirectory(unter)
+        Try
+            Dim ex As New DevEx.DateiExplorer
+            Using f = Auf(ex)
+                Assert.True(ex.Navigiere(wurzel))
+                Assert.Equal(wurzel, ex.AktuellerPfad.TrimEnd(Path.DirectorySeparatorChar))
+                Assert.False(ex.KannZurueck)
+                Assert.True(ex.Navigiere(unter))
+                Assert.True(ex.KannZurueck)
+                ex.Zurueck()
+                Assert.Equal(wurzel, ex.AktuellerPfad.TrimEnd(Path.DirectorySeparatorChar))
+                Assert.False(ex.Navigiere(Path.Combine(wurzel, "fehlt")))
+            End Using
+        Finally
+            Directory.Delete(wurzel, True)
+        End Try
+    End Sub
+
 End Class

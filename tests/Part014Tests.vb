@@ -172,6 +172,38 @@ Public Class Part014FormTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub LogViewerShowsStoredLogRowsFromPostgreSql()
+        Dim acc As New clsAccess
+        Dim cn As Object = acc.ConnectDataBase_ConnectionString("Provider=NPGSQL;" & TestDb.ConnectionString)
+        Dim sTable As String = "log014_" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Try
+            ' clsDatabaseLog creates a missing table with SQL Server's IDENTITY, so on PostgreSQL it must exist.
+            acc.Execute(cn, "CREATE TABLE " & sTable & " (ID_Log serial PRIMARY KEY, ID_User integer, Username varchar(255), Date timestamp, ID_Type integer, LogText text, Obj varchar(255), Func varchar(255))")
+            Dim log As New clsDatabaseLog(cn, sTable)
+            log.SetLogInfo(NORNERIO.Standard.BaseClasses.Enums.eLogType.LoginUser, "angemeldet", "tester")
+            log.LogDate = Now.AddMinutes(-1)
+            Assert.True(log.Store())
+            log = New clsDatabaseLog(cn, sTable)
+            log.SetLogInfo(NORNERIO.Standard.BaseClasses.Enums.eLogType.ErrorMsg, "fehlgeschlagen", "tester")
+            Assert.True(log.Store())
+            Using frm As New NORNERIO.Standard.frmShowLogs(cn, sTable, "MBCS_Test014")
+                frm.Show()
+                Application.DoEvents()
+                Dim grid = CType(frm.Controls.Find("DataGridViewLogs", True)(0), DataGridView)
+                Assert.Equal({"fehlgeschlagen", "angemeldet"}, grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("LogText").Value)).ToArray())
+                Dim lst = CType(frm.Controls.Find("lst_LogTypes", True)(0), ListView)
+                lst.Items(4).Selected = True
+                Application.DoEvents()
+                Assert.Equal({"fehlgeschlagen"}, grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("LogText").Value)).ToArray())
+                frm.Close()
+            End Using
+        Finally
+            acc.Execute(cn, "DROP TABLE IF EXISTS " & sTable)
+            cn.Close()
+        End Try
+    End Sub
+
 End Class
 
 <Collection("Part014")>

@@ -181,4 +181,36 @@ Public Class Part015Tests
         Assert.False(cs.IsEqualData(laea52, laea0))
         Assert.False(cs.IsEqualData(clsCoordinateSystems.Proj4_WGS84, cs.GetProjectionInfo(25832).ToProj4String()))
     End Sub
+
+    <Fact>
+    Public Sub GMapViewer_ShowsMarkersForGivenPoints()
+        Using frm As New Form With {.Width = 640, .Height = 480}
+            Dim viewer As New GMapViewer With {.Dock = DockStyle.Fill, .AppTitle = "MBCS_Test", .RegistryName = "Part015GMapViewer", .IsNoCheckWebConnection = True, .IsCacheUsed = False}
+            frm.Controls.Add(viewer)
+            frm.Show()
+            viewer.InitMap(True)
+            Dim layer = viewer.CreateOverlay("Fundorte", DotSpatial.Data.FeatureType.Point)
+            Dim points = {Tuple.Create(10.13, 54.32, "Kiel"), Tuple.Create(9.99, 53.55, "Hamburg"), Tuple.Create(10.69, 53.87, "Lübeck")}
+            For Each p In points
+                Assert.True(layer.AddPoint(p.Item1, p.Item2, p.Item3, p.Item3))
+            Next
+            viewer.RefreshMap(False)
+            Application.DoEvents()
+
+            Assert.True(viewer.HasGeometries)
+            Dim markers = layer.Overlay.Markers
+            Assert.Equal(3, markers.Count)
+            Assert.All(markers, Sub(m) Assert.True(m.IsVisible))
+            Assert.Equal(points.Select(Function(p) p.Item3), markers.Select(Function(m) CStr(m.Tag)))
+            Assert.Equal(54.32, markers(0).Position.Lat, 6)
+            Assert.Equal(10.13, markers(0).Position.Lng, 6)
+
+            ' zooming to the layer brings all given points into view
+            viewer.ZoomToGeometries()
+            For Each p In points
+                Assert.True(viewer.ViewArea.Contains(New GMap.NET.PointLatLng(p.Item2, p.Item1)), p.Item3)
+            Next
+        End Using
+    End Sub
+
 End Class

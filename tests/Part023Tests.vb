@@ -29,4 +29,129 @@ Public Class Part023Tests
         Assert.Equal(Color.Green.ToArgb(), cat.PolygonSymbolizer.FillColor.ToArgb())
     End Sub
 
+    Private Shared Function WritePointShapefile() As String
+        Dim dir = IO.Path.Combine(IO.Path.GetTempPath(), "p023_" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(dir)
+        Dim fs As New DotSpatial.Data.FeatureSet(DotSpatial.Data.FeatureType.Point)
+        fs.DataTable.Columns.Add("Name", GetType(String))
+        Dim gf As New NetTopologySuite.Geometries.GeometryFactory()
+        For i = 0 To 4
+            fs.AddFeature(gf.CreatePoint(New NetTopologySuite.Geometries.Coordinate(500000 + i * 100, 5700000 + i * 100))).DataRow("Name") = "P" & i
+        Next
+        fs.Projection = DotSpatial.Projections.ProjectionInfo.FromEpsgCode(25832)
+        Dim shp = IO.Path.Combine(dir, "punkte.shp")
+        fs.SaveAs(shp, True)
+        Return shp
+    End Function
+
+    Private Shared Function Friendly(Of T)(owner As Object, name As String) As T
+        Return CType(owner.GetType().GetProperty(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).GetValue(owner), T)
+    End Function
+
+    Private Shared Sub WithMap(job As Action(Of NORNERIO.Standard.DesktopGIS.Map_Control, String))
+        Using frm As New Form With {.Width = 900, .Height = 700}
+            Dim mc As New NORNERIO.Standard.DesktopGIS.Map_Control With {.Dock = DockStyle.Fill}
+            frm.Controls.Add(mc)
+            frm.Show()
+            Application.DoEvents()
+            job(mc, WritePointShapefile())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MapControl_OpensEmpty()
+        WithMap(Sub(mc, shp)
+                    Assert.Equal(0, mc.LayerCount)
+                    Assert.Equal(0, mc.SelectionCountFeatures)
+                    Assert.True(Friendly(Of DotSpatial.Controls.Map)(mc, "Map").Visible)
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MapControl_AddsShapefileLayer()
+        WithMap(Sub(mc, shp)
+                    Dim key = mc.AddLayer_File(shp, True)
+                    Assert.NotEqual("", key)
+                    Assert.Equal(1, mc.LayerCount)
+                    Assert.Equal(5, mc.GetFeatureLayerByKey(key).FeatureSet.Features.Count)
+                    Assert.Equal(25832, mc.GetLayerEPSG(key))
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MapControl_ZoomsToFullAndGivenExtent()
+        WithMap(Sub(mc, shp)
+                    mc.AddLayer_File(shp, True)
+                    Dim map = Friendly(Of DotSpatial.Controls.Map)(mc, "Map")
+                    mc.ZoomToFullExtent()
+                    Assert.True(map.ViewExtents.Contains(New DotSpatial.Data.Extent(500000, 5700000, 500400, 5700400)))
+                    mc.ZoomToExtent(500000, 5700000, 500100, 5700100)
+                    Assert.InRange(map.ViewExtents.Width, 99, 300)
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MapControl_SelectsFeaturesInExtent()
+        WithMap(Sub(mc, shp)
+                    Dim key = mc.AddLayer_File(shp, True)
+                    mc.SelectionAdd(key, Indices:=mc.GetIndices(key, New DotSpatial.Data.Extent(499950, 5699950, 500250, 5700250)))
+                    Assert.Equal(3, mc.SelectionCountFeatures)
+                    Assert.True(mc.SelectionIsFeatureSelected(key, 2))
+                    Assert.False(mc.SelectionIsFeatureSelected(key, 3))
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MapControl_MeasuresClickedLine()
+        WithMap(Sub(mc, shp)
+                    mc.AddLayer_File(shp, True)
+                    mc.ZoomToFullExtent()
+                    mc.SetMapModus(NORNERIO.Standard.DesktopGIS.Map_Control.eMapModus.MeasureLine)
+                    Dim map = Friendly(Of DotSpatial.Controls.Map)(mc, "Map")
+                    Dim click = GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                    Dim dbl = GetType(Control).GetMethod("OnMouseDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                    Dim p1 = map.ProjToPixel(New NetTopologySuite.Geometries.Coordinate(500000, 5700000))
+                    Dim p2 = map.ProjToPixel(New NetTopologySuite.Geometries.Coordinate(500300, 5700400))
+                    click.Invoke(map, {New MouseEventArgs(MouseButtons.Left, 1, p1.X, p1.Y, 0)})
+                    click.Invoke(map, {New MouseEventArgs(MouseButtons.Left, 1, p2.X, p2.Y, 0)})
+                    dbl.Invoke(map, {New MouseEventArgs(MouseButtons.Left, 2, p2.X, p2.Y, 0)})
+                    Dim measure = Friendly(Of NORNERIO.Standard.DesktopGIS.Map_Measure)(mc, "Map_Measure")
+                    Dim t = CType(measure.GetType().GetField("_MeasureTable", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(measure), DataTable)
+                    Dim laenge = t.Select("Feldname = 'Linienlänge'").Single()("Wert").ToString()
+                    Assert.EndsWith(" m", laenge)
+                    Assert.InRange(CDbl(laenge.Replace(" m", "").Replace(".", "").Replace(",", "")), 490, 510)
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MapControl_SavesAndOpensProject()
+        WithMap(Sub(mc, shp)
+                    mc.AddLayer_File(shp, True)
+                    Dim prj = IO.Path.Combine(IO.Path.GetDirectoryName(shp), "karte.dspx")
+                    mc.SaveProjectFile(prj)
+                    Assert.True(IO.File.Exists(prj))
+                    mc.ClearLayers()
+                    Assert.Equal(0, mc.LayerCount)
+                    mc.OpenProjectFile(prj)
+                    Assert.Equal(1, mc.LayerCount)
+                    Assert.Equal(5, mc.GetFeatureLayerByKey(mc.LayerKeys(0)).FeatureSet.Features.Count)
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MapControl_DataTableShowsOnlySelectedFeatures()
+        WithMap(Sub(mc, shp)
+                    Dim key = mc.AddLayer_File(shp, True)
+                    mc.SelectionAdd(key, Indices:=New List(Of Integer) From {1, 3})
+                    mc.ShowDataTable(key)
+                    Dim dt = Friendly(Of NORNERIO.Standard.DesktopGIS.Map_DataTable)(mc, "Map_DataTable")
+                    Dim grid = Friendly(Of NORNERIO.Standard.Controls.GridGroupingEx)(dt, "GridGrouping")
+                    Assert.Equal(5, grid.Table.FilteredRecords.Count)
+                    dt.ShowOnlySelected = True
+                    Assert.Equal({"P1", "P3"}, grid.Table.FilteredRecords.Select(Function(r) CStr(r("Name"))).OrderBy(Function(n) n).ToArray())
+                    dt.ShowOnlySelected = False
+                    Assert.Equal(5, grid.Table.FilteredRecords.Count)
+                End Sub)
+    End Sub
+
 End Class

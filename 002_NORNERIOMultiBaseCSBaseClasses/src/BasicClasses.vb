@@ -138,7 +138,7 @@ Public Class clsEditableItems
                 Exit Sub
             Case eUserGroup.Admin_3
                 Select Case _App.User.Herkunft_Mode
-                    Case eModeHerkunft.None, eModeHerkunft.ReduceRightsBasicRole 'Keine Herkunftsauswahl
+                    Case eModeHerkunft.DoNotUse, eModeHerkunft.ReduceRightsBasicRole 'Keine Herkunftsauswahl
                         'Alle editierbar
                         _Hashtable_EditableItems.Add(CInt(ID_Entity), _Liste_temp)
                         Exit Sub
@@ -178,7 +178,7 @@ Public Class clsEditableItems
                         Select Case _App.User.UserGroup
                             Case eUserGroup.Admin_3
                                 Select Case _App.User.Herkunft_Mode
-                                    Case eModeHerkunft.None, eModeHerkunft.ReduceRightsBasicRole
+                                    Case eModeHerkunft.DoNotUse, eModeHerkunft.ReduceRightsBasicRole
                                         'Keine Herkunftsauswahl bei Admins 
 
                                     Case eModeHerkunft.ReduceRights

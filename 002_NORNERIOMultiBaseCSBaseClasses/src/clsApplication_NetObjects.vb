@@ -146,7 +146,7 @@ Public Class clsApplication_NetObjects
 
   Public ReadOnly Property Functions() As clsFunctions
     Get
-      If _Functions Is Nothing Then _Functions = New clsFunctions
+      If _Functions Is Nothing Then _Functions = New clsFunctions With {.App = _App}
       Return _Functions
     End Get
   End Property

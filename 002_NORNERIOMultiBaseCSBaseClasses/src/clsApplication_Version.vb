@@ -182,7 +182,10 @@ Public Class clsApplication_Version
 			' The parent of CommonDocuments is taken, which on Windows Vista and later is the
 			' public profile folder. Each folder level is created on demand. Creation errors are
 			' not caught here, so this getter can throw.
-			Dim ret As String = (New IO.DirectoryInfo(Environment.GetFolderPath(Environment.SpecialFolder.CommonDocuments))).Parent.FullName
+			Dim Docs As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonDocuments)
+			' Mono on Linux has no public documents folder; the user's profile stands in for it.
+			If Docs = "" Then Docs = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "Documents")
+			Dim ret As String = (New IO.DirectoryInfo(Docs)).Parent.FullName
 			If ret.EndsWith("\") = False Then
 				ret &= "\"
 			End If

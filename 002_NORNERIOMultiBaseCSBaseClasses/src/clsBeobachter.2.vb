@@ -238,7 +238,7 @@ Partial Public Class clsBeobachter
         ' BatBase persons and BirdBase centres also need the matching edit right. Other person
         ' types pass here.
         Select Case ID_Personentyp
-            Case ePersonentyp.BatBase_Beobachter, ePersonentyp.BatBase_Operator
+            Case ePersonentyp.BatBase_Finder, ePersonentyp.BatBase_Beringer
                 If _App.UserRights.AllowEditBatBaseOrte = False Then
                     CanEditText = "Der Beobachter ist ein BatBase-Beobachter. Sie besitzen keine Berechtigung zum Bearbeiten dieses Beobachters."
                     Return False

@@ -252,7 +252,7 @@ Partial Public Class clsBeobachter
     SQL.Append("FROM tblRinge ")
     SQL.Append("INNER JOIN tblRingserien ON tblRingserien.GUID_Ringserie = tblRinge.GUID_Ringserie ")
     ' Only rings whose use is Abgeschrieben are read.
-    SQL.Append("WHERE GUID_Beobachter=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Beobachter, _App.Database.OLEDBConnection, ",", True) & " AND ID_Ringverwendung = " & clsEnums.eRingverwendung.Abgeschrieben & " ")
+    SQL.Append("WHERE GUID_Beobachter=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Beobachter, _App.Database.OLEDBConnection, ",", True) & " AND ID_Ringverwendung = " & clsEnums.eRingverwendung.Verloren & " ")
     ' Rows reach AddRing in series, number and date order.
     SQL.Append("ORDER BY Ringserie,Ringnummer,Date_Ausgabe")
 

@@ -222,7 +222,7 @@ Partial Public Class clsBeobachter
         Get
             ' Counts this person's BatBase records of type Beringung (ringing). The query runs on
             ' every read.
-            Return NZ(_App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblDaten", "GUID_Beobachter=" & FormatGUID(_GUID_Beobachter, _App.Database.OLEDBConnection, ",", True) & " AND ID_AddIn=" & clsEnums.eAddIn.BatBase & " AND ID_FundTyp=" & clsEnums.eFundtypen.Beringung, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0)
+            Return NZ(_App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblDaten", "GUID_Beobachter=" & FormatGUID(_GUID_Beobachter, _App.Database.OLEDBConnection, ",", True) & " AND ID_AddIn=" & clsEnums.eAddInType.BatBase & " AND ID_FundTyp=" & clsEnums.eFundTyp.Beringung, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0)
         End Get
     End Property
 
@@ -230,7 +230,7 @@ Partial Public Class clsBeobachter
         Get
             ' Counts every BatBase record of this person that is not a ringing, so the two counts
             ' together cover all BatBase records.
-            Return NZ(_App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblDaten", "GUID_Beobachter=" & FormatGUID(_GUID_Beobachter, _App.Database.OLEDBConnection, ",", True) & " AND ID_AddIn=" & clsEnums.eAddIn.BatBase & " AND ID_FundTyp <> " & clsEnums.eFundtypen.Beringung, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0)
+            Return NZ(_App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblDaten", "GUID_Beobachter=" & FormatGUID(_GUID_Beobachter, _App.Database.OLEDBConnection, ",", True) & " AND ID_AddIn=" & clsEnums.eAddInType.BatBase & " AND ID_FundTyp <> " & clsEnums.eFundTyp.Beringung, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0)
         End Get
     End Property
 
@@ -399,7 +399,7 @@ Partial Public Class clsBeobachter
             If Arten.Trim = "" Then Return _Values
 
             Dim Arr = Arten.Split("|")
-            For Each Val In Arr
+            For Each Val As String In Arr
                 If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Val) Then
                     _Values.Add(Val)
                 End If
@@ -409,7 +409,7 @@ Partial Public Class clsBeobachter
         End Get
         Set(value As List(Of Integer))
             Dim _b As New Text.StringBuilder
-            For Each Val In value
+            For Each Val As Integer In value
                 If _b.Length > 0 Then _b.Append("|")
                 _b.Append(Val)
             Next

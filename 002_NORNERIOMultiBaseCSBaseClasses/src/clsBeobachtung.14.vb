@@ -365,7 +365,7 @@ Partial Public Class clsBeobachtung
 
             ' This updates the change date of all literature still linked to the record,
             ' including links that were kept.
-            clsGlobalFunctions.UpdateChangeDateByWhereClause(_App, NORNERIO.MultiBaseCS.Tables.clsCloudTables.eCloudTables.tblLiteratur, "GUID_Literatur IN (SELECT GUID_Literatur FROM tblLiteraturMapping WHERE GUID_Daten=" & FormatGUID(_GUID_Daten, _App.Database.OLEDBConnection, ",", True) & ")", False)
+            clsGlobalFunctions.UpdateChangeDateByWhereClause(_App, clsCloudTables.eCloudTables.tblLiteratur, "GUID_Literatur IN (SELECT GUID_Literatur FROM tblLiteraturMapping WHERE GUID_Daten=" & FormatGUID(_GUID_Daten, _App.Database.OLEDBConnection, ",", True) & ")", False)
 
             _HasChanges_MappingLiteratur = False
 

@@ -87,7 +87,7 @@ Partial Public Class clsBeobachtung
   ' Otherwise any existing type 3 detail is removed, so a stale dummy species cannot survive a
   ' species change.
   If _Detail_DummyArt.Trim <> "" And _
-     _App.NetObjects.Functions(_ID_Art) = True Then
+     _App.NetObjects.Functions.IsDummyArt(_ID_Art) = True Then
    Detail = New clsDetail(_App, NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(_GUID_Daten), 3, _ID_Kategorie)
    Detail.Wert = _Detail_DummyArt.Trim
    Detail.Store(False)

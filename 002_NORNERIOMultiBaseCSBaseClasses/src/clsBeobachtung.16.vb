@@ -157,19 +157,19 @@ Partial Public Class clsBeobachtung
     ' This gives the raster string length required by the tolerance. For example, UTM1 needs 2
     ' characters and an unknown tolerance needs 5.
     Select Case _ID_Toleranz
-      Case CInt(clsEnums.eToleranz.Hoch)
+      Case CInt(clsEnums.eToleranz.genau_bis_100_m)
         RasterLength = RasterLengthTolerance0
-      Case CInt(clsEnums.eToleranz.Mittel)
+      Case CInt(clsEnums.eToleranz.genau_100_bis_500_m)
         RasterLength = RasterLengthTolerance0
-      Case CInt(clsEnums.eToleranz.MTBQ)
+      Case CInt(clsEnums.eToleranz.genau_500_bis_1000_m)
         RasterLength = RasterLengthTolerance1
-      Case CInt(clsEnums.eToleranz.HochPlus)
+      Case CInt(clsEnums.eToleranz.genau_500_bis_1000_m)
         RasterLength = RasterLengthTolerance1
-      Case CInt(clsEnums.eToleranz.UTM1)
+      Case CInt(clsEnums.eToleranz.Raster_16tel_Quadrant)
         RasterLength = RasterLengthTolerance2
-      Case CInt(clsEnums.eToleranz.UTM100)
+      Case CInt(clsEnums.eToleranz.Raster_4tel_Quadrant)
         RasterLength = RasterLengthTolerance3
-      Case CInt(clsEnums.eToleranz.UTM10)
+      Case CInt(clsEnums.eToleranz.Raster_Quadrant)
         RasterLength = RasterLengthTolerance4
       Case Else
         RasterLength = RasterLengthTolerance5
@@ -179,7 +179,7 @@ Partial Public Class clsBeobachtung
     If _MTB.HasValue Then
       Select Case _ID_Toleranz
         ' Hoch and Mittel carry no quadrant. A quadrant of 0 clears a stored one below.
-        Case CInt(clsEnums.eToleranz.Mittel), CInt(clsEnums.eToleranz.Hoch)
+        Case CInt(clsEnums.eToleranz.genau_100_bis_500_m), CInt(clsEnums.eToleranz.genau_bis_100_m)
           MTBQ = 0
         Case Else
           MTBQ = _App.NetObjects.Fundpunkt.TK25Quadrant
@@ -229,7 +229,7 @@ Partial Public Class clsBeobachtung
       ' When the toleranz has been degraded the funktions above are not updating the raster values
       If _MTB.HasValue Then
         Select Case _ID_Toleranz
-          Case CInt(clsEnums.eToleranz.Hoch), CInt(clsEnums.eToleranz.Mittel)
+          Case CInt(clsEnums.eToleranz.genau_bis_100_m), CInt(clsEnums.eToleranz.genau_100_bis_500_m)
             Raster = ""
           Case Else
             Raster = _App.NetObjects.Fundpunkt(RasterLength)
@@ -241,7 +241,7 @@ Partial Public Class clsBeobachtung
       End If
       If _LAEACellCode.HasValue Then
         Select Case _ID_Toleranz
-          Case CInt(clsEnums.eToleranz.Hoch), CInt(clsEnums.eToleranz.Mittel)
+          Case CInt(clsEnums.eToleranz.genau_bis_100_m), CInt(clsEnums.eToleranz.genau_100_bis_500_m)
             LaeaRaster = ""
           Case Else
             LaeaRaster = _App.NetObjects.Fundpunkt.LAEA10RasterValue(RasterLength)
@@ -273,8 +273,8 @@ Partial Public Class clsBeobachtung
     If Standard.Components.clsGlobalFunctions.IsNumber(sAnzahl.Trim) And sAnzahl.Contains(",") = False AndAlso sAnzahl.Contains(".") = False Then
       _Anzahl_Min = CInt(sAnzahl.Trim)
       _Anzahl_Max = Nothing
-      _ID_GenauigkeitAnzahl = CInt(clsEnums.eID_GenauigkeitAnzahl.Genau)
-      _ID_Nachweissicherheit = CInt(clsEnums.eID_Nachweissicherheit.Keine_Angaben)
+      _ID_GenauigkeitAnzahl = CInt(clsEnums.eGenauigkeit_Anzahl.Genau)
+      _ID_Nachweissicherheit = CInt(clsEnums.eNachweissicherheit.KeineBewertung)
       _HasChanges = True
       Return True
     Else
@@ -284,22 +284,22 @@ Partial Public Class clsBeobachtung
       If sAnzahl.ToLower.Contains("c1") Then
         _Anzahl_Min = Nothing
         _Anzahl_Max = Nothing
-        _ID_GenauigkeitAnzahl = CInt(clsEnums.eID_GenauigkeitAnzahl.Keine_Angaben)
-        _ID_Nachweissicherheit = CInt(clsEnums.eID_Nachweissicherheit.Sicher)
+        _ID_GenauigkeitAnzahl = CInt(clsEnums.eGenauigkeit_Anzahl.Keine_Angaben)
+        _ID_Nachweissicherheit = CInt(clsEnums.eNachweissicherheit.C1)
         _HasChanges = True
         Return True
       ElseIf sAnzahl.ToLower.Contains("c2") Then
         _Anzahl_Min = Nothing
         _Anzahl_Max = Nothing
-        _ID_GenauigkeitAnzahl = CInt(clsEnums.eID_GenauigkeitAnzahl.Keine_Angaben)
-        _ID_Nachweissicherheit = CInt(clsEnums.eID_Nachweissicherheit.Überwiegend_sicher)
+        _ID_GenauigkeitAnzahl = CInt(clsEnums.eGenauigkeit_Anzahl.Keine_Angaben)
+        _ID_Nachweissicherheit = CInt(clsEnums.eNachweissicherheit.C2)
         _HasChanges = True
         Return True
       ElseIf sAnzahl.ToLower.Contains("c3") Then
         _Anzahl_Min = Nothing
         _Anzahl_Max = Nothing
-        _ID_GenauigkeitAnzahl = CInt(clsEnums.eID_GenauigkeitAnzahl.Keine_Angaben)
-        _ID_Nachweissicherheit = CInt(clsEnums.eID_Nachweissicherheit.Wenig_sicher)
+        _ID_GenauigkeitAnzahl = CInt(clsEnums.eGenauigkeit_Anzahl.Keine_Angaben)
+        _ID_Nachweissicherheit = CInt(clsEnums.eNachweissicherheit.C3)
         _HasChanges = True
         Return True
 
@@ -326,8 +326,8 @@ Partial Public Class clsBeobachtung
 
         _Anzahl_Min = CInt(sSplit(0))
         _Anzahl_Max = CInt(sSplit(1))
-        _ID_GenauigkeitAnzahl = CInt(clsEnums.eID_GenauigkeitAnzahl.Bereich)
-        _ID_Nachweissicherheit = CInt(clsEnums.eID_Nachweissicherheit.Keine_Angaben)
+        _ID_GenauigkeitAnzahl = CInt(clsEnums.eGenauigkeit_Anzahl.Bereich)
+        _ID_Nachweissicherheit = CInt(clsEnums.eNachweissicherheit.KeineBewertung)
         _HasChanges = True
         Return True
 
@@ -346,8 +346,8 @@ Partial Public Class clsBeobachtung
 
         _Anzahl_Min = CInt(sAnzahl.Trim)
         _Anzahl_Max = Nothing
-        _ID_GenauigkeitAnzahl = CInt(clsEnums.eID_GenauigkeitAnzahl.kleiner_als)
-        _ID_Nachweissicherheit = CInt(clsEnums.eID_Nachweissicherheit.Keine_Angaben)
+        _ID_GenauigkeitAnzahl = CInt(clsEnums.eGenauigkeit_Anzahl.Minimum)
+        _ID_Nachweissicherheit = CInt(clsEnums.eNachweissicherheit.KeineBewertung)
         _HasChanges = True
         Return True
 
@@ -367,8 +367,8 @@ Partial Public Class clsBeobachtung
 
         _Anzahl_Min = CInt(sAnzahl.Trim)
         _Anzahl_Max = Nothing
-        _ID_GenauigkeitAnzahl = CInt(clsEnums.eID_GenauigkeitAnzahl.Ungefähr)
-        _ID_Nachweissicherheit = CInt(clsEnums.eID_Nachweissicherheit.Keine_Angaben)
+        _ID_GenauigkeitAnzahl = CInt(clsEnums.eGenauigkeit_Anzahl.Schaetzung)
+        _ID_Nachweissicherheit = CInt(clsEnums.eNachweissicherheit.KeineBewertung)
         _HasChanges = True
         Return True
 

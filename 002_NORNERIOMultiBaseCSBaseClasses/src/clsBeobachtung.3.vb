@@ -412,7 +412,7 @@ Partial Public Class clsBeobachtung
                 Else
                     ' The lookup uses the raw field, while the two checks above use the formatted
                     ' getter.
-                    Return clsDatenbankherkunftData.get_ID_Datenbankherkunft(_GUID_Datenbankherkunft)
+                    Return clsDatenbankherkunftData.ID_Datenbankherkunft(_GUID_Datenbankherkunft)
                 End If
             End If
         End Get
@@ -420,7 +420,7 @@ Partial Public Class clsBeobachtung
             ' Setting the ID is translated back into a GUID. If the lookup returns blank, for
             ' example for an unknown ID, nothing changes, so this setter can never clear the
             ' database origin.
-            Dim strGUID_Datenbankherkunft As String = clsDatenbankherkunftData.get_GUID_Datenbankherkunft(value)
+            Dim strGUID_Datenbankherkunft As String = clsDatenbankherkunftData.GUID_Datenbankherkunft(value)
             If strGUID_Datenbankherkunft.Trim = "" Then
                 Exit Property
             Else

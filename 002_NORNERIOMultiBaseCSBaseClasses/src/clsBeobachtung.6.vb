@@ -743,7 +743,7 @@ Partial Public Class clsBeobachtung
             If Me._App.Database.DBMS <> Me._TableSQLDBMS Then Me._TableSQL = ""
             If Me._TableSQL.Trim = "" Then
                 Dim swTable As New clsTable(clsTables.eTables.tblDaten)
-                Me._TableSQL = "SELECT " & swTable.FieldsSQL(Me._App.Database.Schema, , , Me._App.Database.DBMS)
+                Me._TableSQL = "SELECT " & swTable.FieldsSQL(Me._App.Database.Schema, False, False, Me._App.Database.DBMS)
                 ' ReplaceAsStatements rewrites the cached text in place for this connection. It
                 ' must run before the DBMS is recorded, so a cached string is always already
                 ' adapted to _TableSQLDBMS.

@@ -183,7 +183,7 @@ Partial Public Class clsBeobachtung
         ' The detail value is read only when this check passes for the species id. Otherwise
         ' _Detail_DummyArt keeps its previous value, but the detail data is still marked as
         ' loaded.
-        If _App.NetObjects.Functions(_ID_Art) Then
+        If _App.NetObjects.Functions.IsDummyArt(_ID_Art) Then
             Dim oDetail As clsDetail
 
             oDetail = New clsDetail(_App, clsGlobalFunctions.FormatGUID_Std(_GUID_Daten), 3, _ID_Kategorie)

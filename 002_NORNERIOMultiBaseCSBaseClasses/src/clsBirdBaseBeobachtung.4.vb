@@ -48,7 +48,7 @@ Partial Public Class clsBirdBaseBeobachtung
         _DatumWiedervorlage = Nothing
         _ID_Art = 0
         _ID_Alter = 0
-        _ID_GenauigkeitDatum = clsEnums.eGenauigkeit_Datum.unbekannt
+        _ID_GenauigkeitDatum = clsEnums.eGenauigkeit_Datum.InnerhalbEinigerJahreOderUnbekannt
         _ID_GenauigkeitAnzahl = 0
         _ID_Art_Wirtsvogel = 0
         _ID_BStatus_1 = 0
@@ -57,10 +57,10 @@ Partial Public Class clsBirdBaseBeobachtung
         _ID_BStatus_4 = 0
         _ID_Fundstatus = 0
         _ID_Bearbeitungsstatus = clsEnums.eBearbeitungsstatus.NonDefiniert
-        _ID_FundTyp = clsEnums.eFundTyp.Beringung_Faengling
+        _ID_FundTyp = clsEnums.eFundTyp.Beringung
         _ID_Fundursache = 0
         _ID_Fundzustand = 0
-        _ID_Geschlecht = clsEnums.eGeschlecht.Undefiniert
+        _ID_Geschlecht = clsEnums.eGeschlecht.Unbekannt
         _ID_VerifikationRing = 0
         _ID_ArtSonderkennzeichen = 0
         _ID_InhaltSonderkennzeichen = 0
@@ -452,7 +452,7 @@ Partial Public Class clsBirdBaseBeobachtung
         Else
             ' Unvollständiges Update: Datensatzstatus prüfen
             Select Case ID_FundTyp
-                Case clsEnums.eFundTyp.Beringung_Aestling, clsEnums.eFundTyp.Beringung_Nestling
+                Case clsEnums.eFundTyp.Beringung
                     Functions.CheckRingVerwendet(Zentrale, Ringserie, Ringnummer)
             End Select
         End If

@@ -254,7 +254,7 @@ Partial Public Class clsBirdBaseBeobachtung
                 If sBuilder.Length > 0 Then sBuilder.Append(", ")
                 sBuilder.Append("K: " & sTemp)
             End If
-            sTemp = Verweise(False, True)
+            sTemp = NestverweiseText(False)
             If sTemp.Trim <> "" Then
                 If sBuilder.Length > 0 Then sBuilder.Append(", ")
                 sBuilder.Append(sTemp)
@@ -532,7 +532,7 @@ Partial Public Class clsBirdBaseBeobachtung
 
             oRow = _DataTableZusammenfassung.NewRow
             oRow("Feld") = "Verweise"
-            oRow("Wert") = Verweise(True)
+            oRow("Wert") = NestverweiseText(True)
             .Rows.Add(oRow)
 
             oRow = _DataTableZusammenfassung.NewRow

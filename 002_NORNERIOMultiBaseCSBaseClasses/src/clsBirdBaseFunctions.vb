@@ -195,7 +195,7 @@ Public Class clsBirdBaseFunctions
                     "INNER JOIN tblRingserien ON tblRinge.GUID_Ringserie = tblRingserien.GUID_Ringserie " & _
                     "LEFT OUTER JOIN tblDaten ON tblRinge.Ringnummer = tblDaten.Ringnummer AND tblDaten.Zentrale IN (" & _App.NetObjects.BirdBaseZentralen.HomeZentraleInSQL & ") AND tblDaten.Ringserie = tblRingserien.Ringserie " & _
                     "AND tblDaten.ID_FundTyp=" & eFundTyp.Beringung & " " & _
-                    "LEFT OUTER JOIN tblRingnummerAlias ON tblRinge.Ringnummer = tblRingnummerAlias.Alias_Ringnummer AND tblRingnummerAlias.Alias_Zentrale IN (" & _App.NetObjects.BirdBaseZentralen.HomeZentraleInSQL & ") AND tblRingnummerAlias.Alias_Ringserie = tblRingserien.Ringserie AND tblRingnummerAlias.ID_AliasTyp IN (" & eID_AliasTyp.BB_TRAPEZ_RingserieHistorie & "," & eID_AliasTyp.BB_TRAPEZ_RingserieBeringung & ") " & _
+                    "LEFT OUTER JOIN tblRingnummerAlias ON tblRinge.Ringnummer = tblRingnummerAlias.Alias_Ringnummer AND tblRingnummerAlias.Alias_Zentrale IN (" & _App.NetObjects.BirdBaseZentralen.HomeZentraleInSQL & ") AND tblRingnummerAlias.Alias_Ringserie = tblRingserien.Ringserie AND tblRingnummerAlias.ID_AliasTyp IN (" & eAliasTyp.Historienummer & "," & eAliasTyp.Neuberingung & ") " & _
                     "WHERE GUID_Ring IN (" & strGUIDs_Ring.ToString() & ")"
                 oDataset = _App.Database.GetDataset(strSQL)
                 strGUIDs_Ring.Clear()
@@ -813,7 +813,7 @@ Public Class clsBirdBaseFunctions
         strSQL.Append("LEFT OUTER JOIN tblGeometrie ON tblDaten.GUID_Ort=tblGeometrie.GUID_Ort ")
         ' Every join onto tblRingnummerAlias, here and in the extended part, can return
         ' several rows per observation. That repeats the observation in the result.
-        strSQL.Append("LEFT OUTER JOIN tblRingnummerAlias tblSonderkennzeichen ON tblDaten.GUID_Daten=tblSonderkennzeichen.GUID_Daten AND tblSonderkennzeichen.ID_AliasTyp=" & eID_AliasTyp.E_TRAPEZ_SONDERKENNZEICHEN & " ")
+        strSQL.Append("LEFT OUTER JOIN tblRingnummerAlias tblSonderkennzeichen ON tblDaten.GUID_Daten=tblSonderkennzeichen.GUID_Daten AND tblSonderkennzeichen.ID_AliasTyp=" & eAliasTyp.Sonderkennzeichen & " ")
 
         If blnExtended_DataTable = True Then
             strSQL.Append("LEFT OUTER JOIN tblArten ON tblDaten.ID_Art=tblArten.ID_Art ")
@@ -823,7 +823,7 @@ Public Class clsBirdBaseFunctions
             strSQL.Append("LEFT OUTER JOIN tblQualitaet ON tblDaten.ID_Qualitaet=tblQualitaet.ID_Qualitaet ")
             strSQL.Append("LEFT OUTER JOIN tblBeobachter ON tblDaten.GUID_Beobachter=tblBeobachter.GUID_Beobachter ")
             strSQL.Append("LEFT OUTER JOIN tblHerkunft ON tblDaten.GUID_Herkunft=tblHerkunft.GUID_Herkunft ")
-            strSQL.Append("LEFT OUTER JOIN tblRingnummerAlias ON tblDaten.GUID_Daten=tblRingnummerAlias.GUID_Daten And tblRingnummerAlias.ID_AliasTyp IN (" & eID_AliasTyp.BB_TRAPEZ_RingserieBeringung & "," & eID_AliasTyp.BB_TRAPEZ_RingserieHistorie & ") ")
+            strSQL.Append("LEFT OUTER JOIN tblRingnummerAlias ON tblDaten.GUID_Daten=tblRingnummerAlias.GUID_Daten And tblRingnummerAlias.ID_AliasTyp IN (" & eAliasTyp.Neuberingung & "," & eAliasTyp.Historienummer & ") ")
             strSQL.Append("LEFT OUTER JOIN tblUserRefList tblFundTyp ON tblDaten.ID_FundTyp=tblFundTyp.ID_URef ")
             strSQL.Append("LEFT OUTER JOIN tblUserRefList tblGenauigkeitDatum ON tblDaten.ID_GenauigkeitDatum=tblGenauigkeitDatum.ID_URef ")
             strSQL.Append("LEFT OUTER JOIN tblUserRefList tblGenauigkeitAnzahl ON tblDaten.ID_GenauigkeitAnzahl=tblGenauigkeitAnzahl.ID_URef ")
@@ -1275,12 +1275,12 @@ Public Class clsBirdBaseFunctions
         strSQL.Append("SELECT DISTINCT GUID_ParentBeobachter FROM tblBeobachterMapping ")
         strSQL.Append("INNER JOIN tblBeobachter ON tblBeobachterMapping.GUID_ParentBeobachter = tblBeobachter.GUID_Beobachter ")
         strSQL.Append("WHERE tblBeobachterMapping.GUID_Beobachter=" & clsGlobalFunctions.FormatGUID(GUID_Beobachter_Beringung, Application.Database.OLEDBConnection, ",", True) & " AND ")
-        strSQL.Append("tblBeobachter.ID_Personentyp=" & eID_Personentyp.GENERATION_ID & ") ")
+        strSQL.Append("tblBeobachter.ID_Personentyp=" & ePersonentyp.BirdBase_BeringerGruppe & ") ")
         strSQL.Append("AND GUID_ParentBeobachter IN (")
         strSQL.Append("SELECT DISTINCT GUID_ParentBeobachter FROM tblBeobachterMapping ")
         strSQL.Append("INNER JOIN tblBeobachter ON tblBeobachterMapping.GUID_ParentBeobachter = tblBeobachter.GUID_Beobachter ")
         strSQL.Append("WHERE tblBeobachterMapping.GUID_Beobachter=" & clsGlobalFunctions.FormatGUID(GUID_Beobachter_Wiederfund, Application.Database.OLEDBConnection, ",", True) & " AND ")
-        strSQL.Append("tblBeobachter.ID_Personentyp=" & eID_Personentyp.GENERATION_ID & ") ")
+        strSQL.Append("tblBeobachter.ID_Personentyp=" & ePersonentyp.BirdBase_BeringerGruppe & ") ")
 
         ' A NULL scalar counts as 0.
         If clsGlobalFunctions.NZ(_App.Database.ExecuteScalar(strSQL.ToString), 0) > 0 Then Return True
@@ -1376,7 +1376,7 @@ Public Class clsBirdBaseFunctions
                             Select Case CInt(clsGlobalFunctions.NZ(ds.Tables(0).Rows(0).Item("ID_Adressierung"), 0))
                                 Case eAdressierung.KeinBriefdruck
                                     Return ""
-                                Case eAdressierung.Verwendungsbeobachter
+                                Case eAdressierung.Beobachter
                                     If clsGlobalFunctions.NZ(ds.Tables(0).Rows(0).Item("GUID_VerweisBeobachter"), "").ToString.Trim() = "" Then
                                         Return clsGlobalFunctions.FormatGUID_Std(GUID_Beobachter_Adressat)
                                     End If
@@ -1415,7 +1415,7 @@ Public Class clsBirdBaseFunctions
         Dim ReturnValue As String = ""
 
         strSQL.Append("Zentrale IN (" & _App.NetObjects.BirdBaseZentralen(Zentrale).Zentrale_Alias_InSQL(True) & ") AND ")
-        strSQL.Append("UPPER(Ringserie)='" & Ringserie.ToUpper.Replace("'", "''") & "' AND UPPER(Ringnummer)='" & Ringnummer.ToUpper.Replace("'", "''") & "' AND ID_Fundtyp IN (" & eFundTyp.Beringung & "," & eFundTyp.Vorberingung & ")")
+        strSQL.Append("UPPER(Ringserie)='" & Ringserie.ToUpper.Replace("'", "''") & "' AND UPPER(Ringnummer)='" & Ringnummer.ToUpper.Replace("'", "''") & "' AND ID_Fundtyp IN (" & eFundTyp.Beringung & "," & eFundTyp.Umberingung & ")")
         ReturnValue = clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "tblDatenZusatz.Aktenzeichen", "tblDatenZusatz INNER JOIN tblDaten ON tblDatenZusatz.GUID_Daten = tblDaten.GUID_Daten", strSQL.ToString, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "")
         If ReturnValue.Trim() = "" Then
             ReturnValue = clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "tblDatenZusatz.Aktenzeichen", "tblDatenZusatz INNER JOIN tblTrash ON tblDatenZusatz.GUID_Daten = tblTrash.GUID_Daten", strSQL.ToString, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "")
@@ -1568,7 +1568,7 @@ Public Class clsBirdBaseFunctions
         'Rignummer und Date_Changed updaten
         strSQL.Clear()
         strSQL.Append("UPDATE tblDaten SET Zentrale='" & Replace(oRingnummer.Zentrale, "'", "''") & "', Ringserie='" & Replace(oRingnummer.Ringserie, "'", "''") & "',")
-        strSQL.Append("Ringnummer='" & Replace(oRingnummer.Ringnummer, "'", "''") & "', RingnummerText='" & Replace(oRingnummer.RingnummerText, "'", "''") & "',")
+        strSQL.Append("Ringnummer='" & Replace(oRingnummer.Ringnummer, "'", "''") & "', RingnummerText='" & Replace(oRingnummer.RingnummerText(True, False), "'", "''") & "',")
         strSQL.Append("Date_Changed=" & clsGlobalFunctions.FormatDate(Now(), _App.Database.OLEDBConnection, False) & " ")
         strSQL.Append("WHERE GUID_Daten=" & clsGlobalFunctions.FormatGUID(GUID_Daten, _App.Database.OLEDBConnection, ",", True))
 
@@ -1591,7 +1591,7 @@ Public Class clsBirdBaseFunctions
         ' special marks separately as tblSonderkennzeichen.
         strSQL.Append("DELETE FROM tblRingnummerAlias ")
         strSQL.Append("WHERE GUID_Daten=" & clsGlobalFunctions.FormatGUID(GUID_Daten, _App.Database.OLEDBConnection, ",", True) & " ")
-        strSQL.Append("AND ID_AliasTyp <> " & eID_AliasTyp.E_TRAPEZ_SONDERKENNZEICHEN)
+        strSQL.Append("AND ID_AliasTyp <> " & eAliasTyp.Sonderkennzeichen)
 
         _App.Database.Execute(strSQL.ToString)
 
@@ -2089,7 +2089,7 @@ Public Class clsBirdBaseFunctions
         ' alias check below compares exactly.
         strSQL.Append("UPPER(Ringserie) LIKE UPPER('" & Ringserie.Replace("'", "''") & "') AND UPPER(Ringnummer) LIKE UPPER('" & Ringnummer.Replace("'", "''") & "') AND ")
         strSQL.Append("ID_AddIn=14 AND ")
-        strSQL.Append("ID_Fundtyp IN (" & eFundTyp.Beringung & "," & eFundTyp.Vorberingung & ")")
+        strSQL.Append("ID_Fundtyp IN (" & eFundTyp.Beringung & "," & eFundTyp.Umberingung & ")")
         If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblDaten", strSQL.ToString, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True) > 0 Then Return True
         If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblTrash", strSQL.ToString, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True) > 0 Then Return True
 
@@ -2097,7 +2097,7 @@ Public Class clsBirdBaseFunctions
         strSQL.Clear()
         strSQL.Append("UPPER(Alias_Zentrale) IN (" & strZentrale_Alias_InSQL.ToUpper & ") AND ")
         strSQL.Append("UPPER(Alias_Ringserie)='" & Ringserie.ToUpper.Replace("'", "''") & "' AND UPPER(Alias_Ringnummer)='" & Ringnummer.ToUpper.Replace("'", "''") & "' AND ")
-        strSQL.Append("ID_AliasTyp IN (" & eID_AliasTyp.BB_TRAPEZ_RingserieHistorie & ", " & eID_AliasTyp.BB_TRAPEZ_RingserieBeringung & ")")
+        strSQL.Append("ID_AliasTyp IN (" & eAliasTyp.Historienummer & ", " & eAliasTyp.Neuberingung & ")")
         If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblRingnummerAlias", strSQL.ToString, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True) > 0 Then Return True
 
         Return False
@@ -2180,7 +2180,7 @@ Public Class clsBirdBaseFunctions
         End If
 
         If blnVerwendet = False Then
-            If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblRingnummerAlias", "UPPER(Alias_Zentrale) IN (" & strZentrale_Alias_InSQL.ToUpper & ") AND UPPER(Alias_Ringserie)='" & Ringserie.ToUpper.Replace("'", "''") & "' AND UPPER(Alias_Ringnummer)='" & Ringnummer.ToUpper.Replace("'", "''") & "' AND ID_AliasTyp IN (" & eID_AliasTyp.BB_TRAPEZ_RingserieHistorie & ", " & eID_AliasTyp.BB_TRAPEZ_RingserieBeringung & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True) > 0 Then blnVerwendet = True
+            If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblRingnummerAlias", "UPPER(Alias_Zentrale) IN (" & strZentrale_Alias_InSQL.ToUpper & ") AND UPPER(Alias_Ringserie)='" & Ringserie.ToUpper.Replace("'", "''") & "' AND UPPER(Alias_Ringnummer)='" & Ringnummer.ToUpper.Replace("'", "''") & "' AND ID_AliasTyp IN (" & eAliasTyp.Historienummer & ", " & eAliasTyp.Neuberingung & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True) > 0 Then blnVerwendet = True
         End If
 
         If blnVerwendet = False Then

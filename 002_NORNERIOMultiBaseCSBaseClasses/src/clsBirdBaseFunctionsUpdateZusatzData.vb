@@ -1185,10 +1185,10 @@ Public Class clsBirdBaseFunctionsUpdateZusatzData
 		'Ringverwendungstyp entsprechend dem an diesem Ort beringter Ring setzen
 		If bln_mitSchlupf Then
 			SQL.Clear()
-			SQL.Append("UPDATE tblRinge SET ID_Ringverwendung=" & CInt(eRingverwendung.Rout) & " ")
+			SQL.Append("UPDATE tblRinge SET ID_Ringverwendung=" & CInt(eRingverwendung.Verwendet) & " ")
 			SQL.Append("WHERE GUID_Ringserie IN (SELECT GUID_Ringserie FROM tblRingserien WHERE ")
 			SQL.Append("tblRingserien.Zentrale=" & FormatValue(rngFirstZentrale, True, True, "", Nothing, False, False, False) & " AND tblRingserien.Ringserie=" & FormatValue(rngFirstRingserie, True, True, "", Nothing, False, False, False) & ") ")
-			SQL.Append("AND tblRinge.Ringnummer=" & FormatValue(rngFirstRingnummer, True, True, "", Nothing, False, False, False) & " AND (ID_Ringverwendung <> " & CInt(eRingverwendung.Rout) & " OR ID_Ringverwendung IS NULL)")
+			SQL.Append("AND tblRinge.Ringnummer=" & FormatValue(rngFirstRingnummer, True, True, "", Nothing, False, False, False) & " AND (ID_Ringverwendung <> " & CInt(eRingverwendung.Verwendet) & " OR ID_Ringverwendung IS NULL)")
 
 			Application.NetObjects.Access.Execute(Application.Database.OLEDBConnection,
 																 SQL.ToString(),
@@ -1200,7 +1200,7 @@ Public Class clsBirdBaseFunctionsUpdateZusatzData
 			SQL.Append("UPDATE tblRinge SET ID_Ringverwendung=0 ")
 			SQL.Append("WHERE GUID_Ringserie IN (SELECT GUID_Ringserie FROM tblRingserien WHERE ")
 			SQL.Append("tblRingserien.Zentrale=" & FormatValue(rngFirstZentrale, True, True, "", Nothing, False, False, False) & " AND tblRingserien.Ringserie=" & FormatValue(rngFirstRingserie, True, True, "", Nothing, False, False, False) & ") ")
-			SQL.Append("AND tblRinge.Ringnummer=" & FormatValue(rngFirstRingnummer, True, True, "", Nothing, False, False, False) & " AND ID_Ringverwendung = " & CInt(eRingverwendung.Rout))
+			SQL.Append("AND tblRinge.Ringnummer=" & FormatValue(rngFirstRingnummer, True, True, "", Nothing, False, False, False) & " AND ID_Ringverwendung = " & CInt(eRingverwendung.Verwendet))
 			Application.NetObjects.Access.Execute(Application.Database.OLEDBConnection,
 																 SQL.ToString(),
 																 Application.Database.CommandTimeOut,
@@ -1212,13 +1212,13 @@ Public Class clsBirdBaseFunctionsUpdateZusatzData
 		' EingetraeneAlias and LetzteNachverschiebungParallel rows for the target ring are also
 		' marked as Rout.
 		SQL.Clear()
-		SQL.Append("UPDATE tblRinge SET ID_Ringverwendung=" & CInt(eRingverwendung.Rout) & " ")
+		SQL.Append("UPDATE tblRinge SET ID_Ringverwendung=" & CInt(eRingverwendung.Verwendet) & " ")
 		SQL.Append("WHERE GUID_Ring IN (")
 		SQL.Append("SELECT GUID_Ring FROM tblRinge ")
 		SQL.Append("INNER JOIN tblRingserien ON tblRinge.GUID_Ringserie = tblRingserien.GUID_Ringserie ")
 		SQL.Append("INNER JOIN tblRingnummerAlias ON tblRingserien.Zentrale = tblRingnummerAlias.Alias_Zentrale AND tblRingserien.Ringserie = tblRingnummerAlias.Alias_Ringserie AND tblRinge.Ringnummer = tblRingnummerAlias.Alias_Ringnummer ")
 		SQL.Append("WHERE ")
-		SQL.Append("(ID_Ringverwendung <> " & CInt(eRingverwendung.Rout) & " OR ID_Ringverwendung IS NULL) AND tblRingnummerAlias.Zentrale=" & FormatValue(rngFirstZentrale, True, True, "", Nothing, False, False, False) & " AND tblRingnummerAlias.Ringserie=" & FormatValue(rngFirstRingserie, True, True, "", Nothing, False, False, False) & " AND tblRingnummerAlias.Ringnummer=" & FormatValue(rngFirstRingnummer, True, True, "", Nothing, False, False, False) & " AND ID_AliasTyp IN (" & CInt(eAliasTyp.EingetraeneAlias) & "," & CInt(eAliasTyp.LetzteNachverschiebungParallel) & "))")
+		SQL.Append("(ID_Ringverwendung <> " & CInt(eRingverwendung.Verwendet) & " OR ID_Ringverwendung IS NULL) AND tblRingnummerAlias.Zentrale=" & FormatValue(rngFirstZentrale, True, True, "", Nothing, False, False, False) & " AND tblRingnummerAlias.Ringserie=" & FormatValue(rngFirstRingserie, True, True, "", Nothing, False, False, False) & " AND tblRingnummerAlias.Ringnummer=" & FormatValue(rngFirstRingnummer, True, True, "", Nothing, False, False, False) & " AND ID_AliasTyp IN (" & CInt(eAliasTyp.EingetraeneAlias) & "," & CInt(eAliasTyp.LetzteNachverschiebungParallel) & "))")
 		Application.NetObjects.Access.Execute(Application.Database.OLEDBConnection,
 															 SQL.ToString(),
 															 Application.Database.CommandTimeOut,

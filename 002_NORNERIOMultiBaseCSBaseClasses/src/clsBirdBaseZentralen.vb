@@ -435,7 +435,7 @@ Public Class clsBirdBaseZentralen
             With New clsBeobachter(_App)
                 .ID_Personentyp = clsEnums.ePersonentyp.BirdBase_Zentrale
                 .ID_Anrede = clsEnums.eAnrede.Keine_Anrede
-                .ID_Sprache = clsEnums.eSprache.Sprache_Nicht_Zugewiesen
+                .ID_Sprache = clsEnums.eSprache.KeineAuswahl
                 .GUID_Region = ""
                 .Beobachter = "Unbekannte Zentrale"
                 .Flag_Aktuell = True

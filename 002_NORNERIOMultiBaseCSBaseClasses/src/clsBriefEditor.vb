@@ -1212,7 +1212,7 @@ Public Class clsBriefEditor
                         UpdateText(Content, "VGBeringung", oBeobachtung.Aktenzeichen)
                     End If
                     If Content.Contains(clsTextbaustein.TAG_Brief_VogelartBeringung) Then
-                        UpdateText(Content, "VogelartBeringung", _App.NetObjects.ArtData.ArtData(oBeobachtung.ID_Art)(ID_Sprache))
+                        UpdateText(Content, "VogelartBeringung", _App.NetObjects.ArtData.ArtData(oBeobachtung.ID_Art).DisplayText_Brief(ID_Sprache))
                     End If
                     If Content.Contains(clsTextbaustein.TAG_Brief_VogelartWissenschaftlichBeringung) Then
                         UpdateText(Content, "VogelartWissenschaftlichBeringung", _App.NetObjects.ArtData.ArtData(oBeobachtung.ID_Art).Art_BirdBase)
@@ -1392,7 +1392,7 @@ Public Class clsBriefEditor
                 ' of a lookup.
                 If oBeobachtung.ID_Art > 0 Then
                     If Content.Contains(clsTextbaustein.TAG_Brief_VogelartWiederfund) Then
-                        UpdateText(Content, "VogelartWiederfund", _App.NetObjects.ArtData.ArtData(oBeobachtung.ID_Art)(ID_Sprache))
+                        UpdateText(Content, "VogelartWiederfund", _App.NetObjects.ArtData.ArtData(oBeobachtung.ID_Art).DisplayText_Brief(ID_Sprache))
                     End If
                     If Content.Contains(clsTextbaustein.TAG_Brief_VogelartWissenschaftlichWiederfund) Then
                         UpdateText(Content, "VogelartWissenschaftlichWiederfund", _App.NetObjects.ArtData.ArtData(oBeobachtung.ID_Art).Art_BirdBase)
@@ -1475,7 +1475,7 @@ Public Class clsBriefEditor
                     UpdateText(Content, "BemerkungenWiederfund", oBeobachtung.Bemerkung)
                 End If
                 If Content.Contains(clsTextbaustein.TAG_Brief_RingnummerPartnerWiederfund) Then
-                    UpdateText(Content, "RingnummerPartnerWiederfund", oBeobachtung.Ringnummer(True, False, False))
+                    UpdateText(Content, "RingnummerPartnerWiederfund", oBeobachtung.RingnummerText(True, False))
                 End If
                 If Content.Contains(clsTextbaustein.TAG_Brief_BeobachterWiederfund) Then
                     UpdateText(Content, "BeobachterWiederfund", oBeobachtung.Beobachter)

@@ -189,15 +189,15 @@ Check_Dataset:
                     ' Enum values are concatenated as their numbers. The full filter for this type
                     ' is then "ID_Personentyp=<n> AND Beobachter <> '' AND Flag_Visible=True AND
                     ' Flag_Deleted=False" when both flag columns exist.
-                    StrRowFilterA = "ID_Personentyp=" & clsEnums.ePersonentypBatBase.Beringer & " AND Beobachter <> ''"
+                    StrRowFilterA = "ID_Personentyp=" & clsEnums.ePersonentyp.BatBase_Beringer & " AND Beobachter <> ''"
                 Case eComboDatasetTyp.BatBase_BeringerUndFinder
-                    StrRowFilterA = "(ID_Personentyp=" & clsEnums.ePersonentypBatBase.Beringer & " OR ID_Personentyp=" & clsEnums.ePersonentypBatBase.Finder & ") AND Beobachter <> ''"
+                    StrRowFilterA = "(ID_Personentyp=" & clsEnums.ePersonentyp.BatBase_Beringer & " OR ID_Personentyp=" & clsEnums.ePersonentyp.BatBase_Finder & ") AND Beobachter <> ''"
                 Case eComboDatasetTyp.BirdBase_Beringer
-                    StrRowFilterA = "ID_Personentyp=" & clsEnums.ePersonentypBirdBase.Beringer & " AND Beobachter <> ''"
+                    StrRowFilterA = "ID_Personentyp=" & clsEnums.ePersonentyp.BirdBase_Beringer & " AND Beobachter <> ''"
                 Case eComboDatasetTyp.BirdBase_BeringerUndFinder
-                    StrRowFilterA = "(ID_Personentyp=" & clsEnums.ePersonentypBirdBase.Beringer & " OR ID_Personentyp=" & clsEnums.ePersonentypBirdBase.Finder & ") AND Beobachter <> ''"
+                    StrRowFilterA = "(ID_Personentyp=" & clsEnums.ePersonentyp.BirdBase_Beringer & " OR ID_Personentyp=" & clsEnums.ePersonentyp.BirdBase_Finder & ") AND Beobachter <> ''"
                 Case eComboDatasetTyp.BirdBase_BeringerGruppen
-                    StrRowFilterA = "(ID_Personentyp=" & clsEnums.ePersonentypBirdBase.Helfer & " OR ID_Personentyp=" & clsEnums.ePersonentypBirdBase.Gruppe & ") AND Beobachter <> ''"
+                    StrRowFilterA = "(ID_Personentyp=" & clsEnums.ePersonentyp.BirdBase_Helfer & " OR ID_Personentyp=" & clsEnums.ePersonentyp.BirdBase_BeringerGruppe & ") AND Beobachter <> ''"
 
 
                 Case eComboDatasetTyp.BatBase_Beringungsorte
@@ -208,7 +208,7 @@ Check_Dataset:
                     StrRowFilterA = "(ID_Verwendung IS NULL OR ID_Verwendung > -1)"
 
                 Case eComboDatasetTyp.BirdBase_Zentralen
-                    StrRowFilterA = "(ID_Personentyp=" & clsEnums.ePersonentypBirdBase.Zentrale & ")"
+                    StrRowFilterA = "(ID_Personentyp=" & clsEnums.ePersonentyp.BirdBase_Zentrale & ")"
                 Case eComboDatasetTyp.BirdBase_Referenzorte
                     StrRowFilterA = "(ID_Verwendung IS NULL OR ID_Verwendung > -1)"
 
@@ -221,7 +221,7 @@ Check_Dataset:
                     StrRowFilterA = "(Anzahl > 0)"
 
                 Case eComboDatasetTyp.Beutegreifer
-                    Dim StrArtenSichtbar As String = Application.NetObjects.Functions.GetIDArtInSQLFromIDSubSystem(Application, clsEnums.eIDSubSystem.Beutegreifer)
+                    Dim StrArtenSichtbar As String = Application.NetObjects.Functions.GetIDArtInSQLFromIDSubSystem(Application, clsEnums.eSubSystem.MBCS_Beutegreifer)
                     If StrArtenSichtbar.Trim <> "" Then
                         ' For these three types, a non-empty subsystem list replaces whatever
                         ' RowFilterExtended the caller passed. If the list is empty, the caller's
@@ -230,14 +230,14 @@ Check_Dataset:
                     End If
 
                 Case eComboDatasetTyp.Fledermaeuse
-                    Dim StrArtenSichtbar As String = Application.NetObjects.Functions.GetIDArtInSQLFromIDSubSystem(Application, clsEnums.eIDSubSystem.Fledermaeuse)
+                    Dim StrArtenSichtbar As String = Application.NetObjects.Functions.GetIDArtInSQLFromIDSubSystem(Application, clsEnums.eSubSystem.MBCS_Fledermäuse)
                     If StrArtenSichtbar.Trim <> "" Then
                         RowFilterExtended = "(ID_Art IN (" & StrArtenSichtbar & "))"
                     End If
 
                 Case eComboDatasetTyp.Traegerbaeume
 
-                    Dim StrArtenSichtbar As String = Application.NetObjects.Functions.GetIDArtInSQLFromIDSubSystem(Application, clsEnums.eIDSubSystem.TraegerbaeumeFraßbäume)
+                    Dim StrArtenSichtbar As String = Application.NetObjects.Functions.GetIDArtInSQLFromIDSubSystem(Application, clsEnums.eSubSystem.MBCS_Traegerbaeume)
                     If StrArtenSichtbar.Trim <> "" Then
                         RowFilterExtended = "(ID_Art IN (" & StrArtenSichtbar & "))"
                     End If

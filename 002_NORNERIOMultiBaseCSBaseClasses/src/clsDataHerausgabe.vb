@@ -106,7 +106,7 @@ Public Class clsImportTargetField
             ' the type.
             _FieldType = value
             Select Case value
-                Case clsEnums.eImportTargetFieldType.Data_String, clsEnums.eImportTargetFieldType.Data_ComboDatasetTyp, clsEnums.eImportTargetFieldType.Data_ComboDatasetTyp_NN
+                Case clsEnums.eImportTargetFieldType.Data_String, clsEnums.eImportTargetFieldType.Data_With_Reference_ID
                     TextFieldLength = 255
                 Case Else
                     TextFieldLength = 0

@@ -142,7 +142,7 @@ Public Class clsDatenLog
         ' blank or the empty GUID. Returns True both when nothing changed and when an entry
         ' was added.
         If LogData = False Then Return False
-        If _App.Version.AppType < Enums.eAPPTYPE.Daten Then Return False
+        If _App.Version.AppType < clsEnums.eAppType.Professional Then Return False
 
         If GUID_Daten.Trim = "" Then Return False
         If Standard.Components.clsGlobalFunctions.GUID_Equal(GUID_Daten, System.Guid.Empty.ToString) Then Return False
@@ -186,7 +186,7 @@ Public Class clsDatenLog
         Dim sTable As String = ""
 
         If LogData = False Then Return False
-        If _App.Version.AppType < Enums.eAPPTYPE.Daten Then Return False
+        If _App.Version.AppType < clsEnums.eAppType.Professional Then Return False
 
         If GUID_Daten.Trim = "" Then Return False
         If Standard.Components.clsGlobalFunctions.GUID_Equal(GUID_Daten, System.Guid.Empty.ToString) Then Return False
@@ -247,7 +247,7 @@ Public Class clsDatenLog
         ' Logging off or nothing pending counts as success. Only MySQL and SQL Server CE are
         ' written. For any other system this returns False and the entries stay cached.
         If LogData = False Then Return True
-        If _App.Version.AppType < Enums.eAPPTYPE.Daten Then Return True
+        If _App.Version.AppType < clsEnums.eAppType.Professional Then Return True
 
         If CountLogs(Table) = 0 Then Return True
 

@@ -496,7 +496,7 @@ Public Class clsDetails
         For Each lR As DataRow In _DatasetDetails.Tables(0).Rows
             ' Only list fields with a numeric value get the German list text. Other values keep
             ' the raw text.
-            If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(lR.Item("Wert"), "")) And NORNERIO.Standard.Components.clsGlobalFunctions.NZ(lR.Item("ID_DT"), 0) = eDataType.Liste Then
+            If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(lR.Item("Wert"), "")) And NORNERIO.Standard.Components.clsGlobalFunctions.NZ(lR.Item("ID_DT"), 0) = eDataType.eAuswahlID Then
                 lR.Item("WertText") = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.UserRefList, CStr(CInt(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(lR.Item("Wert"), 0))), eSprache.German)
             End If
         Next
@@ -609,7 +609,7 @@ Public Class clsDetails
             Select Case NORNERIO.Standard.Components.clsGlobalFunctions.NZ(lDR(0).Item("ID_DT"), 0)
                 ' Only the stored text "1" gives "Ja". Anything else, including empty, gives
                 ' "Nein".
-                Case eDataType.JaNein
+                Case eDataType.eBoolean
                     If NORNERIO.Standard.Components.clsGlobalFunctions.NZ(lDR(0).Item("WertText"), "").ToString = "1" Then
                         Return "Ja"
                     Else

@@ -338,6 +338,7 @@ Partial Public Class clsEnums
         AuslandsdatensatzBeringungAngefordert = 536
         InlandsdatensatzBeringungNichtAngefordert = 537
         InlandsdatensatzBeringungAngefordert = 538
+        NonDefiniert = 0
     End Enum
 
     Public Enum eBiberrevierdetail
@@ -372,6 +373,7 @@ Partial Public Class clsEnums
         Atlantisch = 1
         Kontinental = 2
         Alpin = 3
+        Nicht_Erkannt = 0
     End Enum
 
     Public Enum eBirdBaseUpdateReferencePlaceUpdateMode
@@ -414,6 +416,9 @@ Partial Public Class clsEnums
         EMailAnforderungBeringer = 577
         EMailBeringerbrief = 578
         EMailImportOhneRingbestand = 861
+        NachtrageAnZentrale = 862
+        NachtrageAnBeringer = 863
+        EingeladenerFund = 864
     End Enum
 
     Public Enum eCanLoginStatus

@@ -78,6 +78,7 @@ Partial Public Class clsEnums
         Beringung = 540
         Wiederfund = 542
         Umberingung = 541
+        Unbekannt = 0
     End Enum
 
     ''' <summary>
@@ -701,6 +702,7 @@ Partial Public Class clsEnums
     ''' from 256 to 259 misses it.
     ''' </summary>
     Enum eGenauigkeit_Anzahl
+        Keine_Angaben = 0
         Genau = 256
         Minimum = 257
         Schaetzung = 258

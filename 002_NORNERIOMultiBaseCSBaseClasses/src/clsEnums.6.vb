@@ -119,6 +119,7 @@ Partial Public Class clsEnums
     WMS = 4
     WebTileServer = 5
 
+    GrObMap = 2
   End Enum
   Public Enum eMapImageModus
 
@@ -226,6 +227,7 @@ Partial Public Class clsEnums
   End Enum
   Public Enum eLand
     Deutschland = 1
+    Nicht_erkannt = 0
   End Enum
 
   ''' <summary>

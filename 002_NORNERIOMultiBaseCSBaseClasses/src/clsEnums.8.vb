@@ -11,6 +11,7 @@ Partial Public Class clsEnums
     <Description("Nicht verwenden")> DoNotUse = 0
     <Description("Rechte erweitern")> ExpandRights = 1
     <Description("Rechte einschränken")> ReduceRights = 2
+    ReduceRightsBasicRole = 2
   End Enum
 
   Public Enum eModusArtenMemoBundesland
@@ -211,6 +212,8 @@ Partial Public Class clsEnums
     <Description("Behörde")> Behoerde = 6                           'Behörde, Projektmitarbeiter, Freiwillige etc. 
     <Description("BirdBase: Gruppe")> BirdBase_BeringerGruppe = 7   'Beringergruppe
     <Description("BirdBase: EWF-Gruppe")> BirdBase_EWFBeringerGruppe = 8   'Standard-EWF-Finder für BirdBase-EWF-Wiederfunde
+    <Description("BirdBase: Helfer")> BirdBase_Helfer = 9
+    KeineAuswahl = 0
   End Enum
 
   Public Enum eRasterType
@@ -321,6 +324,7 @@ Partial Public Class clsEnums
     Spanish = 2
     English = 3
     German = 4
+    KeineAuswahl = 0
   End Enum
 
   ''' <summary>
@@ -341,6 +345,7 @@ Partial Public Class clsEnums
     <Description("Florenliste: Name_ID")> Florenliste_Name_ID = 11
     <Description("BfN_Code (zusätzlich)")> BFN_Code_Additional = 12
     <Description("Biofliege: WRRL_DV_NR")> Biofliege_WRRL_DV_NR = 13
+    Undefiniert = 0
   End Enum
 
   ''' <summary>
@@ -371,6 +376,7 @@ Partial Public Class clsEnums
   ''' "ungenau".
   ''' </summary>
   Public Enum eToleranz
+    unbekannt = 0
     <Description("genau (bis 100m)")> genau_bis_100_m = 1
     <Description("genau (100m bis 500m)")> genau_100_bis_500_m = 2
     <Description("genau (500m bis 1000m)")> genau_500_bis_1000_m = 3
@@ -467,6 +473,7 @@ Partial Public Class clsEnums
   Public Enum eVerweisTyp 'für BirdBase
     Altvogel = 515
     Jungvogel = 517
+    keiner = 0
   End Enum
   Public Enum eVerwendung
     OhneEinschraenkung = 1

@@ -703,7 +703,7 @@ Public Class clsFFHLRTRegistrationFormPDF
           'Pflichtparameter
           Paragraph = Table(cntRow, 0).AddParagraph 'Icon Pflichtparameter
           Paragraph.ParagraphFormat.HorizontalAlignment = Syncfusion.DocIO.DLS.HorizontalAlignment.Center
-          Picture = Paragraph.AppendPicture(_App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.Icon_bfn7143))
+          Picture = Paragraph.AppendPicture(_App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.Information_2))
           Picture.LockAspectRatio = True
           Picture.Width = 10
           Table(cntRow, 0).Width = 30
@@ -713,7 +713,7 @@ Public Class clsFFHLRTRegistrationFormPDF
             'BfN-Parameter
             Paragraph = Table(cntRow, 0).AddParagraph 'Icon BfN-Parameter (tblFFHKriterienDef.ID_Mapping)
             Paragraph.ParagraphFormat.HorizontalAlignment = Syncfusion.DocIO.DLS.HorizontalAlignment.Center
-            Picture = Paragraph.AppendPicture(_App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.Icon_Paarhuferkrebs7212))
+            Picture = Paragraph.AppendPicture(_App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.BfN))
             Picture.LockAspectRatio = True
             Picture.Width = 10
             Table(cntRow, 0).Width = 30
@@ -791,7 +791,7 @@ Public Class clsFFHLRTRegistrationFormPDF
       ' notwendig" marker.
       If clsGlobalFunctions.NZ(Row("Flag_Begruendung"), 0) Then AddBegruendungsbogen = True
       If clsGlobalFunctions.NZ(Row("IDs_Required"), "").ToString.Trim <> "" Then 'Pflichtfeld
-        Picture = Paragraph.AppendPicture(_App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.Icon_bfn7216))
+        Picture = Paragraph.AppendPicture(_App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.Warning))
         Picture.LockAspectRatio = True
         Picture.Width = 10
         AddCheck = False
@@ -799,7 +799,7 @@ Public Class clsFFHLRTRegistrationFormPDF
       If AddBegruendungsbogen Then
         ' When both markers apply, a line break puts the reason marker under the required marker.
         If Not AddCheck Then Paragraph.AppendText(vbCrLf)
-        Picture = Paragraph.AppendPicture(_App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.Icon_bfn7161))
+        Picture = Paragraph.AppendPicture(_App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.PinBoard))
         Picture.LockAspectRatio = True
         Picture.Width = 10
         AddCheck = False
@@ -842,7 +842,7 @@ Public Class clsFFHLRTRegistrationFormPDF
 
     'Zeile 1
     Paragraph = TableLegende(1, 0).AddParagraph
-    Picture = Paragraph.AppendPicture(_App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.Icon_bfn7143))
+    Picture = Paragraph.AppendPicture(_App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.Information_2))
     Picture.LockAspectRatio = True
     Picture.Width = 10
     TableLegende(1, 0).Width = 20
@@ -856,7 +856,7 @@ Public Class clsFFHLRTRegistrationFormPDF
 
     'Zeile 2
     Paragraph = TableLegende(2, 0).AddParagraph 'Icon BfN-Parameter (tblFFHKriterienDef.ID_Mapping)
-    Picture = Paragraph.AppendPicture(_App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.Icon_Paarhuferkrebs7212))
+    Picture = Paragraph.AppendPicture(_App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.BfN))
     Picture.LockAspectRatio = True
     Picture.Width = 10
     TableLegende(2, 0).Width = 20
@@ -871,7 +871,7 @@ Public Class clsFFHLRTRegistrationFormPDF
 
     'Zeile 3
     Paragraph = TableLegende(3, 0).AddParagraph
-    Picture = Paragraph.AppendPicture(_App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.Icon_bfn7216))
+    Picture = Paragraph.AppendPicture(_App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.Warning))
     Picture.LockAspectRatio = True
     Picture.Width = 10
     TableLegende(3, 0).Width = 20
@@ -886,7 +886,7 @@ Public Class clsFFHLRTRegistrationFormPDF
 
     'Zeile 4
     Paragraph = TableLegende(4, 0).AddParagraph
-    Picture = Paragraph.AppendPicture(_App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.Icon_bfn7161))
+    Picture = Paragraph.AppendPicture(_App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.PinBoard))
     Picture.LockAspectRatio = True
     Picture.Width = 10
     TableLegende(4, 0).Width = 20

@@ -1056,7 +1056,7 @@ Public Class clsFFHSummaryPDF
                 Case "OK"
                     oImage = _App.NetObjects.RessourcenFiles.GetImage(eIcons32.OK16)
                 Case Else
-                    oImage = _App.NetObjects.RessourcenFiles.GetImage(eIcons32.Warning16)
+                    oImage = _App.NetObjects.RessourcenFiles.GetImage(eIcons32.Warning)
             End Select
 
             oPara = CType(oTable(iRowIDX, 4), Syncfusion.DocIO.DLS.WTextBody).AddParagraph()

@@ -595,7 +595,7 @@ Public Class clsFilesWeb
 								ex.Message.Trim.ToLower.Contains("Remoteserver".ToLower) Or
 								ex.Message.Trim.ToLower.Contains("Remotename".ToLower)) Then
 
-				_App.AddErrorLogWithConnection(Me.Connection_DataBase, Nothing, ex.Message, "MultiBaseCS.BaseClasses.clsFilesWeb", "Do_Download_Files")
+				_App.AddErrorLogWithConnection(Me.Connection_DataBase, Nothing, ex.Message, "MultiBaseCS.BaseClasses.clsFilesWeb", "Do_Download_Files", "", ex.StackTrace)
 
 			End If
 
@@ -789,7 +789,7 @@ Public Class clsFilesWeb
 
 		Catch ex As Exception
 
-			_App.AddErrorLogWithConnection(Me.Connection_DataBase, Nothing, ex.Message, "MultiBaseCS.BaseClasses.clsFilesWeb", "SetNewFile")
+			_App.AddErrorLogWithConnection(Me.Connection_DataBase, Nothing, ex.Message, "MultiBaseCS.BaseClasses.clsFilesWeb", "SetNewFile", "", ex.StackTrace)
 
 			Return False
 
@@ -1002,7 +1002,7 @@ Public Class clsFilesWeb
 			If Not (ex.Message.Trim.ToLower.Contains("Timeout".ToLower) Or
 				ex.Message.Trim.ToLower.Contains("Remoteserver".ToLower) Or
 				ex.Message.Trim.ToLower.Contains("Remotename".ToLower)) Then
-				_App.AddErrorLogWithConnection(Me.Connection_DataBase, Nothing, ex.Message, "MultiBaseCS.BaseClasses.clsFilesWeb", "Do_Upload_Files")
+				_App.AddErrorLogWithConnection(Me.Connection_DataBase, Nothing, ex.Message, "MultiBaseCS.BaseClasses.clsFilesWeb", "Do_Upload_Files", "", ex.StackTrace)
 			End If
 
 		End Try

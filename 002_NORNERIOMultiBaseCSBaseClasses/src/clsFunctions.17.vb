@@ -48,7 +48,7 @@ Partial Public Class clsFunctions
                 ExcludeFieldsEqual.Add("ID_Ort".ToLower)
             Case clsTables.eTables.tblLiteratur
                 ExcludeFieldsEqual.Add("ID_Literatur".ToLower)
-            Case clsTables.eTables.tblMapping
+            Case clsTables.eTables.tblLiteraturMapping
                 ExcludeFieldsEqual.Add("ID_Mapping".ToLower)
         End Select
 
@@ -362,7 +362,7 @@ Partial Public Class clsFunctions
             ' Each slot is deleted on its own; an exception for one slot is ignored so the
             ' remaining slots are still tried.
             Try
-                Application.NetObjects.Registry.DeleteSetting(NORNERIO.Standard.BaseClasses.clsRegistry.eRegistryType.FormSettings, "Software\melrevik GmbH\" & Application.Version.AppTitle & "\FormSettings\" & cRegistryName, "LastDataBase_" & z)
+                Application.NetObjects.Registry.DeleteSetting(NORNERIO.Standard.BaseClasses.clsRegistry.eRegistryType.HKEY_CURRENT_USER, "Software\melrevik GmbH\" & Application.Version.AppTitle & "\FormSettings\" & cRegistryName, "LastDataBase_" & z)
             Catch ex As Exception
 
             End Try

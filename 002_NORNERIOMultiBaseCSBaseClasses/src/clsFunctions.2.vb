@@ -169,7 +169,7 @@ Partial Public Class clsFunctions
 
     End Function
 
-    Public Sub SetStyle_ListSearch(ByRef oListSearch As Standard.Components.Forms.frmListSearch, ByVal oApplication As clsApplication)
+    Public Sub SetStyle_ListSearch(ByRef oListSearch As Standard.Components.Forms.DevEx.frmListSearch, ByVal oApplication As clsApplication)
 
         If oApplication Is Nothing Then Exit Sub
         If oListSearch Is Nothing Then Exit Sub

@@ -58,7 +58,7 @@ Partial Public Class clsFunctions
 
     sSQL.Append("SELECT tblArten.Art_Deutsch AS Art_Deutsch, tblArten.Art_Wissenschaftlich AS Art_Wissenschaftlich, tblArten.Autor AS Autor, tblArten.Art_User AS Art_User, tblArten.Art_Subgenus AS Art_Subgenus, ")
     sSQL.Append("tblArten.RL20016 AS RL20016, tblArtenRLStand.RLStand20016 AS RLStandStand20016, tblArten.FFH AS FFH, tblArten.BNatSchG as BNatSchG, tblArten.SystemCode AS SystemCode, tblArten.ID_TaxaStatus AS ID_TaxaStatus, ")
-    If App.System.Bundesland <> eStruct.Bund Then
+    If App.System.Bundesland <> eBundeslaender.Deutschland Then
       ' The state code becomes part of the column name, e.g. "RL" plus the code. A matching RL and
       ' RLStand column must exist in tblArten and tblArtenRLStand.
       sSQL.Append("tblArten.RL" & App.System.Bundesland & " AS RL" & App.System.Bundesland & ", ")
@@ -250,7 +250,7 @@ Partial Public Class clsFunctions
     DR.Item("Wert") = NZ(DS.Tables(0).Rows(0).Item("RL20016"), "")
     _DataTable_ArtData.Rows.Add(DR)
 
-    If App.System.Bundesland <> eStruct.Bund Then
+    If App.System.Bundesland <> eBundeslaender.Deutschland Then
       DR = _DataTable_ArtData.NewRow
       DR.Item("Bezeichnung") = "Rote Liste " & GetBundeslandName(App.System.Bundesland)
       DR.Item("Wert") = NZ(DS.Tables(0).Rows(0).Item("RL" & App.System.Bundesland), "")

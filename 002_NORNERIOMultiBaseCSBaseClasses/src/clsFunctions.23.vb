@@ -420,13 +420,13 @@ Partial Public Class clsFunctions
                                  clsEnums.eFFHDataType.DT_Double_Wert_Optional,
                                  clsEnums.eFFHDataType.DT_Text_Wert_Optional,
                                  clsEnums.eFFHDataType.DT_Text_ohne_Bewertung,
-                                 clsEnums.eFFHDataType.DT_Text_mit_Bewertung,
+                                 clsEnums.eFFHDataType.DT_Text,
                                  clsEnums.eFFHDataType.DT_Prozent_ohne_Bewertung,
                                  clsEnums.eFFHDataType.DT_Double_ohne_Bewertung,
                                  clsEnums.eFFHDataType.DT_Integer_ohne_Bewertung,
-                                 clsEnums.eFFHDataType.DT_Double_mit_Bewertung,
-                                 clsEnums.eFFHDataType.DT_Integer_mit_Bewertung,
-                                 clsEnums.eFFHDataType.DT_Prozent_mit_Bewertung
+                                 clsEnums.eFFHDataType.DT_Double,
+                                 clsEnums.eFFHDataType.DT_Integer,
+                                 clsEnums.eFFHDataType.DT_Prozent
                                 .Item("Img_Bundesland") = Application.NetObjects.RessourcenFiles.GetArray(eIcons16.UnknownGray, Imaging.ImageFormat.Png)
 
                             Case Else

@@ -324,13 +324,13 @@ Partial Public Class clsFunctions
 
       Dim ii As Integer
       ' The same clsFundpunkt instance is reused and repositioned for each row.
-      objFP.SetNewFundpunkt(x, y, FundpunktKoordinatenart.Dezimal_WGS84_4326)
+      objFP.SetNewFundpunkt(x, y, 4326)
       If CheckMTB Then
         ii = objFP.TK25Raster
         DRow("MTB") = ii
         If ii > 0 AndAlso StdToleranz > 0 Then
           DRow("MTBQ") = objFP.TK25Quadrant
-          DRow("Raster") = objFP.Raster(StdToleranz)
+          DRow("Raster") = objFP.TK25RasterValue(StdToleranz)
         Else
           DRow("MTBQ") = 0
           DRow("Raster") = ""

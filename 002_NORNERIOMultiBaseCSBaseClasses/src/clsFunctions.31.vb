@@ -511,7 +511,7 @@ Partial Public Class clsFunctions
         oGUIDCollectionToReturn = New clsGUIDCollection(Application)
 
         ' GUIDs come from each entry's ToString, in list order.
-        oGUIDCollectionToReturn.GUIDs = (From e In oBeobachtungen Select e.ToString).ToList
+        oGUIDCollectionToReturn.GUIDs = (From e In oBeobachtungen Select s = e.ToString).ToList
 
         ' nArt ends as -1 for an empty list, as the shared ID_Art when all entries match, and
         ' as 0 at the first mismatch. For example, Art 5,5,5 gives 5, while 5,7,5 gives 0

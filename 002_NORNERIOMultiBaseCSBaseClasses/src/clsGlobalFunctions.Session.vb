@@ -83,6 +83,22 @@ Partial Public Class clsGlobalFunctions
         Return App.User.HasRights(clsEnums.eUserRights.eDeleteOrt, GUID_User, CanDeleteText)
     End Function
 
+    ''' <summary>The user's right to edit a region (general eEdit; there is no region right of its own), checked against the region's owner.</summary>
+    Public Shared Function CanEditRegion(App As clsApplication, GUID_Region As String, GUID_User As String, ByRef CanEditText As String) As Boolean
+        Return App.User.HasRights(clsEnums.eUserRights.eEdit, GUID_User, CanEditText)
+    End Function
+
+    ''' <summary>The user's right to delete a region (general eDelete), checked against the region's owner.</summary>
+    Public Shared Function CanDeleteRegion(App As clsApplication, GUID_Region As String, GUID_User As String, ByRef CanDeleteText As String) As Boolean
+        Return App.User.HasRights(clsEnums.eUserRights.eDelete, GUID_User, CanDeleteText)
+    End Function
+
+    ''' <summary>A species is a bat when it is mapped to the subsystem MBCS_Fledermäuse (tblArtenIDMapping).</summary>
+    Public Shared Function IsFledermaus(ID_Art As Integer, App As clsApplication) As Boolean
+        If ID_Art = 0 OrElse App.Database.OLEDBConnection Is Nothing Then Return False
+        Return App.NetObjects.Access.DCount(App.Database.OLEDBConnection, "*", "tblArtenIDMapping", "ID_Art=" & ID_Art & " AND ID_SubSystem=" & CInt(clsEnums.eSubSystem.MBCS_Fledermäuse), App.Database.CommandTimeOut, App.Database.OLEDBTransaction) > 0
+    End Function
+
     ''' <summary>
     ''' Month and year from text such as "05.2020", "5/2020", "2020-05" or "Mai 2020"; False when no month 1 to 12
     ''' and four-digit year are found.

@@ -789,7 +789,7 @@ Public Class clsImport
 
         Try
             'Test user group Right
-            If CInt(_App.User.UserGroup) < clsEnums.eUserGroup.ImportBearbeiter Then Return False
+            If CInt(_App.User.UserGroup) < clsEnums.eUserGroup.Erfasser_2 Then Return False
 
             'Progress create
             If oProgress Is Nothing Then

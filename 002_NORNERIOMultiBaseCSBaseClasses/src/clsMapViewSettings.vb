@@ -36,7 +36,7 @@ Public Class clsMapViewSettings
 
     Private _IsAutoMapCaption As Boolean = True
     Private _IsAutoMapLegend As Boolean = True
-    Private _TKGitterColor As eFundpunkte = eFundpunkte.Messtischblattgitter
+    Private _TKGitterColor As eFundpunkte = eFundpunkte.C_Dark_Grey
     ''' <summary>
     ''' Starts at 0, which is outside the accepted 1 to 5, so TKGitterSize reads as 1 until a valid
     ''' value is set or loaded. LoadData therefore passes 1 as the fallback.
@@ -57,16 +57,16 @@ Public Class clsMapViewSettings
     ''' Per-period values use index 0 to 4, matching the value names "0" to "4" in the Zeitraum
     ''' sections.
     ''' </summary>
-    Private _Zeitraum_PointSize_Z0 As eFundpunkteSize = eFundpunkteSize.X5
-    Private _Zeitraum_PointSize_Z1 As eFundpunkteSize = eFundpunkteSize.X4
-    Private _Zeitraum_PointSize_Z2 As eFundpunkteSize = eFundpunkteSize.X3
-    Private _Zeitraum_PointSize_Z3 As eFundpunkteSize = eFundpunkteSize.X2
-    Private _Zeitraum_PointSize_Z4 As eFundpunkteSize = eFundpunkteSize.X1
-    Private _Zeitraum_Color_Z0 As eFundpunkte = eFundpunkte.DunkleKontur300_389
-    Private _Zeitraum_Color_Z1 As eFundpunkte = eFundpunkte.Messtischblattgitter
-    Private _Zeitraum_Color_Z2 As eFundpunkte = eFundpunkte.Hell325_464
-    Private _Zeitraum_Color_Z3 As eFundpunkte = eFundpunkte.Rand_Prathistorisch_470_559
-    Private _Zeitraum_Color_Z4 As eFundpunkte = eFundpunkte.Rand_Mittelalter_760_849
+    Private _Zeitraum_PointSize_Z0 As eFundpunkteSize = eFundpunkteSize.Size_18
+    Private _Zeitraum_PointSize_Z1 As eFundpunkteSize = eFundpunkteSize.Size_16
+    Private _Zeitraum_PointSize_Z2 As eFundpunkteSize = eFundpunkteSize.Size_14
+    Private _Zeitraum_PointSize_Z3 As eFundpunkteSize = eFundpunkteSize.Size_12
+    Private _Zeitraum_PointSize_Z4 As eFundpunkteSize = eFundpunkteSize.Size_10
+    Private _Zeitraum_Color_Z0 As eFundpunkte = eFundpunkte.J_Black
+    Private _Zeitraum_Color_Z1 As eFundpunkte = eFundpunkte.C_Dark_Grey
+    Private _Zeitraum_Color_Z2 As eFundpunkte = eFundpunkte.D_Light_Grey
+    Private _Zeitraum_Color_Z3 As eFundpunkte = eFundpunkte.F_Dark_Orange
+    Private _Zeitraum_Color_Z4 As eFundpunkte = eFundpunkte.G_Dark_Red
     Private _Zeitraum_Verlauf_Z0 As Boolean = True
     Private _Zeitraum_Verlauf_Z1 As Boolean = True
     Private _Zeitraum_Verlauf_Z2 As Boolean = True
@@ -78,28 +78,28 @@ Public Class clsMapViewSettings
     Private _Zeitraum_IconSize_Export_Z3 As Integer = 20
     Private _Zeitraum_IconSize_Export_Z4 As Integer = 10
 
-    Private _MapDiagramColor As eFundpunkte = eFundpunkte.Diagramm_Linke_Kontur_176_219_244
+    Private _MapDiagramColor As eFundpunkte = eFundpunkte.B_Light_Blue
     Private _MapDiagramSize As Integer = 8
 
     ''' <summary>
     ''' Suffixes 0, 1, 2, 4, 16, 64 and 256 identify the zoom levels. Each suffix has its own size,
     ''' colour and gradient flag, and the same number is used as the registry value name.
     ''' </summary>
-    Private _PointSize_0 As eFundpunkteSize = eFundpunkteSize.XPX
-    Private _PointSize_256 As eFundpunkteSize = eFundpunkteSize.XPX
-    Private _PointSize_64 As eFundpunkteSize = eFundpunkteSize.XPX
-    Private _PointSize_16 As eFundpunkteSize = eFundpunkteSize.XPX
-    Private _PointSize_4 As eFundpunkteSize = eFundpunkteSize.XPX
-    Private _PointSize_2 As eFundpunkteSize = eFundpunkteSize.X1
-    Private _PointSize_1 As eFundpunkteSize = eFundpunkteSize.X4
+    Private _PointSize_0 As eFundpunkteSize = eFundpunkteSize.Size_8
+    Private _PointSize_256 As eFundpunkteSize = eFundpunkteSize.Size_8
+    Private _PointSize_64 As eFundpunkteSize = eFundpunkteSize.Size_8
+    Private _PointSize_16 As eFundpunkteSize = eFundpunkteSize.Size_8
+    Private _PointSize_4 As eFundpunkteSize = eFundpunkteSize.Size_8
+    Private _PointSize_2 As eFundpunkteSize = eFundpunkteSize.Size_10
+    Private _PointSize_1 As eFundpunkteSize = eFundpunkteSize.Size_16
 
-    Private _PointColor_0 As eFundpunkte = eFundpunkte.FP_410
-    Private _PointColor_256 As eFundpunkte = eFundpunkte.FP_410
-    Private _PointColor_64 As eFundpunkte = eFundpunkte.FP_410
-    Private _PointColor_16 As eFundpunkte = eFundpunkte.FP_410
-    Private _PointColor_4 As eFundpunkte = eFundpunkte.FP_410
-    Private _PointColor_2 As eFundpunkte = eFundpunkte.FP_410
-    Private _PointColor_1 As eFundpunkte = eFundpunkte.FP_410
+    Private _PointColor_0 As eFundpunkte = eFundpunkte.A_Dark_Blue
+    Private _PointColor_256 As eFundpunkte = eFundpunkte.A_Dark_Blue
+    Private _PointColor_64 As eFundpunkte = eFundpunkte.A_Dark_Blue
+    Private _PointColor_16 As eFundpunkte = eFundpunkte.A_Dark_Blue
+    Private _PointColor_4 As eFundpunkte = eFundpunkte.A_Dark_Blue
+    Private _PointColor_2 As eFundpunkte = eFundpunkte.A_Dark_Blue
+    Private _PointColor_1 As eFundpunkte = eFundpunkte.A_Dark_Blue
 
     Private _PointVerlauf_0 As Boolean = True
     Private _PointVerlauf_256 As Boolean = True
@@ -138,7 +138,7 @@ Public Class clsMapViewSettings
         Get
             ' This fallback equals the field's initial value. Change both together, or the default
             ' differs between first run and recovery from an undefined value.
-            If Not [Enum].IsDefined(GetType(eFundpunkteSize), _PointSize_0) Then Return eFundpunkteSize.XPX
+            If Not [Enum].IsDefined(GetType(eFundpunkteSize), _PointSize_0) Then Return eFundpunkteSize.Size_8
             Return _PointSize_0
         End Get
         Set(value As eFundpunkteSize)
@@ -148,7 +148,7 @@ Public Class clsMapViewSettings
     End Property
     Public Property PointSize_1 As eFundpunkteSize
         Get
-            If Not [Enum].IsDefined(GetType(eFundpunkteSize), _PointSize_1) Then Return eFundpunkteSize.X4
+            If Not [Enum].IsDefined(GetType(eFundpunkteSize), _PointSize_1) Then Return eFundpunkteSize.Size_16
             Return _PointSize_1
         End Get
         Set(value As eFundpunkteSize)
@@ -158,7 +158,7 @@ Public Class clsMapViewSettings
     End Property
     Public Property PointSize_2 As eFundpunkteSize
         Get
-            If Not [Enum].IsDefined(GetType(eFundpunkteSize), _PointSize_2) Then Return eFundpunkteSize.X1
+            If Not [Enum].IsDefined(GetType(eFundpunkteSize), _PointSize_2) Then Return eFundpunkteSize.Size_10
             Return _PointSize_2
         End Get
         Set(value As eFundpunkteSize)
@@ -168,7 +168,7 @@ Public Class clsMapViewSettings
     End Property
     Public Property PointSize_4 As eFundpunkteSize
         Get
-            If Not [Enum].IsDefined(GetType(eFundpunkteSize), _PointSize_4) Then Return eFundpunkteSize.XPX
+            If Not [Enum].IsDefined(GetType(eFundpunkteSize), _PointSize_4) Then Return eFundpunkteSize.Size_8
             Return _PointSize_4
         End Get
         Set(value As eFundpunkteSize)
@@ -178,7 +178,7 @@ Public Class clsMapViewSettings
     End Property
     Public Property PointSize_16 As eFundpunkteSize
         Get
-            If Not [Enum].IsDefined(GetType(eFundpunkteSize), _PointSize_16) Then Return eFundpunkteSize.XPX
+            If Not [Enum].IsDefined(GetType(eFundpunkteSize), _PointSize_16) Then Return eFundpunkteSize.Size_8
             Return _PointSize_16
         End Get
         Set(value As eFundpunkteSize)
@@ -188,7 +188,7 @@ Public Class clsMapViewSettings
     End Property
     Public Property PointSize_64 As eFundpunkteSize
         Get
-            If Not [Enum].IsDefined(GetType(eFundpunkteSize), _PointSize_64) Then Return eFundpunkteSize.XPX
+            If Not [Enum].IsDefined(GetType(eFundpunkteSize), _PointSize_64) Then Return eFundpunkteSize.Size_8
             Return _PointSize_64
         End Get
         Set(value As eFundpunkteSize)
@@ -198,7 +198,7 @@ Public Class clsMapViewSettings
     End Property
     Public Property PointSize_256 As eFundpunkteSize
         Get
-            If Not [Enum].IsDefined(GetType(eFundpunkteSize), _PointSize_256) Then Return eFundpunkteSize.XPX
+            If Not [Enum].IsDefined(GetType(eFundpunkteSize), _PointSize_256) Then Return eFundpunkteSize.Size_8
             Return _PointSize_256
         End Get
         Set(value As eFundpunkteSize)
@@ -209,7 +209,7 @@ Public Class clsMapViewSettings
 
     Public Property PointColor_0 As eFundpunkte
         Get
-            If Not [Enum].IsDefined(GetType(eFundpunkte), _PointColor_0) Then Return eFundpunkte.FP_410
+            If Not [Enum].IsDefined(GetType(eFundpunkte), _PointColor_0) Then Return eFundpunkte.A_Dark_Blue
             Return _PointColor_0
         End Get
         Set(value As eFundpunkte)
@@ -219,7 +219,7 @@ Public Class clsMapViewSettings
     End Property
     Public Property PointColor_1 As eFundpunkte
         Get
-            If Not [Enum].IsDefined(GetType(eFundpunkte), _PointColor_1) Then Return eFundpunkte.FP_410
+            If Not [Enum].IsDefined(GetType(eFundpunkte), _PointColor_1) Then Return eFundpunkte.A_Dark_Blue
             Return _PointColor_1
         End Get
         Set(value As eFundpunkte)
@@ -229,7 +229,7 @@ Public Class clsMapViewSettings
     End Property
     Public Property PointColor_2 As eFundpunkte
         Get
-            If Not [Enum].IsDefined(GetType(eFundpunkte), _PointColor_2) Then Return eFundpunkte.FP_410
+            If Not [Enum].IsDefined(GetType(eFundpunkte), _PointColor_2) Then Return eFundpunkte.A_Dark_Blue
             Return _PointColor_2
         End Get
         Set(value As eFundpunkte)
@@ -239,7 +239,7 @@ Public Class clsMapViewSettings
     End Property
     Public Property PointColor_4 As eFundpunkte
         Get
-            If Not [Enum].IsDefined(GetType(eFundpunkte), _PointColor_4) Then Return eFundpunkte.FP_410
+            If Not [Enum].IsDefined(GetType(eFundpunkte), _PointColor_4) Then Return eFundpunkte.A_Dark_Blue
             Return _PointColor_4
         End Get
         Set(value As eFundpunkte)
@@ -249,7 +249,7 @@ Public Class clsMapViewSettings
     End Property
     Public Property PointColor_16 As eFundpunkte
         Get
-            If Not [Enum].IsDefined(GetType(eFundpunkte), _PointColor_16) Then Return eFundpunkte.FP_410
+            If Not [Enum].IsDefined(GetType(eFundpunkte), _PointColor_16) Then Return eFundpunkte.A_Dark_Blue
             Return _PointColor_16
         End Get
         Set(value As eFundpunkte)
@@ -259,7 +259,7 @@ Public Class clsMapViewSettings
     End Property
     Public Property PointColor_64 As eFundpunkte
         Get
-            If Not [Enum].IsDefined(GetType(eFundpunkte), _PointColor_64) Then Return eFundpunkte.FP_410
+            If Not [Enum].IsDefined(GetType(eFundpunkte), _PointColor_64) Then Return eFundpunkte.A_Dark_Blue
             Return _PointColor_64
         End Get
         Set(value As eFundpunkte)
@@ -269,7 +269,7 @@ Public Class clsMapViewSettings
     End Property
     Public Property PointColor_256 As eFundpunkte
         Get
-            If Not [Enum].IsDefined(GetType(eFundpunkte), _PointColor_256) Then Return eFundpunkte.FP_410
+            If Not [Enum].IsDefined(GetType(eFundpunkte), _PointColor_256) Then Return eFundpunkte.A_Dark_Blue
             Return _PointColor_256
         End Get
         Set(value As eFundpunkte)
@@ -362,7 +362,7 @@ Public Class clsMapViewSettings
 
     Public Property TKGitterColor As eFundpunkte
         Get
-            If Not [Enum].IsDefined(GetType(eFundpunkte), _TKGitterColor) Then Return eFundpunkte.Messtischblattgitter
+            If Not [Enum].IsDefined(GetType(eFundpunkte), _TKGitterColor) Then Return eFundpunkte.C_Dark_Grey
             Return _TKGitterColor
         End Get
         Set(value As eFundpunkte)
@@ -442,7 +442,7 @@ Public Class clsMapViewSettings
 
     Public Property Zeitraum_PointSize_0 As eFundpunkteSize
         Get
-            If Not [Enum].IsDefined(GetType(eFundpunkteSize), _Zeitraum_PointSize_Z0) Then Return eFundpunkteSize.X5
+            If Not [Enum].IsDefined(GetType(eFundpunkteSize), _Zeitraum_PointSize_Z0) Then Return eFundpunkteSize.Size_18
             Return _Zeitraum_PointSize_Z0
         End Get
         Set(value As eFundpunkteSize)
@@ -452,7 +452,7 @@ Public Class clsMapViewSettings
     End Property
     Public Property Zeitraum_PointSize_1 As eFundpunkteSize
         Get
-            If Not [Enum].IsDefined(GetType(eFundpunkteSize), _Zeitraum_PointSize_Z1) Then Return eFundpunkteSize.X4
+            If Not [Enum].IsDefined(GetType(eFundpunkteSize), _Zeitraum_PointSize_Z1) Then Return eFundpunkteSize.Size_16
             Return _Zeitraum_PointSize_Z1
         End Get
         Set(value As eFundpunkteSize)
@@ -463,7 +463,7 @@ Public Class clsMapViewSettings
 
     Public Property Zeitraum_PointSize_2 As eFundpunkteSize
         Get
-            If Not [Enum].IsDefined(GetType(eFundpunkteSize), _Zeitraum_PointSize_Z2) Then Return eFundpunkteSize.X3
+            If Not [Enum].IsDefined(GetType(eFundpunkteSize), _Zeitraum_PointSize_Z2) Then Return eFundpunkteSize.Size_14
             Return _Zeitraum_PointSize_Z2
         End Get
         Set(value As eFundpunkteSize)
@@ -474,7 +474,7 @@ Public Class clsMapViewSettings
 
     Public Property Zeitraum_PointSize_3 As eFundpunkteSize
         Get
-            If Not [Enum].IsDefined(GetType(eFundpunkteSize), _Zeitraum_PointSize_Z3) Then Return eFundpunkteSize.X2
+            If Not [Enum].IsDefined(GetType(eFundpunkteSize), _Zeitraum_PointSize_Z3) Then Return eFundpunkteSize.Size_12
             Return _Zeitraum_PointSize_Z3
         End Get
         Set(value As eFundpunkteSize)
@@ -485,7 +485,7 @@ Public Class clsMapViewSettings
 
     Public Property Zeitraum_PointSize_4 As eFundpunkteSize
         Get
-            If Not [Enum].IsDefined(GetType(eFundpunkteSize), _Zeitraum_PointSize_Z4) Then Return eFundpunkteSize.X1
+            If Not [Enum].IsDefined(GetType(eFundpunkteSize), _Zeitraum_PointSize_Z4) Then Return eFundpunkteSize.Size_10
             Return _Zeitraum_PointSize_Z4
         End Get
         Set(value As eFundpunkteSize)
@@ -495,7 +495,7 @@ Public Class clsMapViewSettings
     End Property
     Public Property Zeitraum_Color_0 As eFundpunkte
         Get
-            If Not [Enum].IsDefined(GetType(eFundpunkte), _Zeitraum_Color_Z0) Then Return eFundpunkte.DunkleKontur300_389
+            If Not [Enum].IsDefined(GetType(eFundpunkte), _Zeitraum_Color_Z0) Then Return eFundpunkte.J_Black
             Return _Zeitraum_Color_Z0
         End Get
         Set(value As eFundpunkte)
@@ -505,7 +505,7 @@ Public Class clsMapViewSettings
     End Property
     Public Property Zeitraum_Color_1 As eFundpunkte
         Get
-            If Not [Enum].IsDefined(GetType(eFundpunkte), _Zeitraum_Color_Z1) Then Return eFundpunkte.Messtischblattgitter
+            If Not [Enum].IsDefined(GetType(eFundpunkte), _Zeitraum_Color_Z1) Then Return eFundpunkte.C_Dark_Grey
             Return _Zeitraum_Color_Z1
         End Get
         Set(value As eFundpunkte)
@@ -516,7 +516,7 @@ Public Class clsMapViewSettings
 
     Public Property Zeitraum_Color_2 As eFundpunkte
         Get
-            If Not [Enum].IsDefined(GetType(eFundpunkte), _Zeitraum_Color_Z2) Then Return eFundpunkte.Hell325_464
+            If Not [Enum].IsDefined(GetType(eFundpunkte), _Zeitraum_Color_Z2) Then Return eFundpunkte.D_Light_Grey
             Return _Zeitraum_Color_Z2
         End Get
         Set(value As eFundpunkte)
@@ -528,7 +528,7 @@ Public Class clsMapViewSettings
 
     Public Property Zeitraum_Color_3 As eFundpunkte
         Get
-            If Not [Enum].IsDefined(GetType(eFundpunkte), _Zeitraum_Color_Z3) Then Return eFundpunkte.Rand_Prathistorisch_470_559
+            If Not [Enum].IsDefined(GetType(eFundpunkte), _Zeitraum_Color_Z3) Then Return eFundpunkte.F_Dark_Orange
             Return _Zeitraum_Color_Z3
         End Get
         Set(value As eFundpunkte)
@@ -538,7 +538,7 @@ Public Class clsMapViewSettings
     End Property
     Public Property Zeitraum_Color_4 As eFundpunkte
         Get
-            If Not [Enum].IsDefined(GetType(eFundpunkte), _Zeitraum_Color_Z4) Then Return eFundpunkte.Rand_Mittelalter_760_849
+            If Not [Enum].IsDefined(GetType(eFundpunkte), _Zeitraum_Color_Z4) Then Return eFundpunkte.G_Dark_Red
             Return _Zeitraum_Color_Z4
         End Get
         Set(value As eFundpunkte)
@@ -639,7 +639,7 @@ Public Class clsMapViewSettings
 
     Public Property MapDiagramColor As eFundpunkte
         Get
-            If Not [Enum].IsDefined(GetType(eFundpunkte), _MapDiagramColor) Then Return eFundpunkte.Diagramm_Linke_Kontur_176_219_244
+            If Not [Enum].IsDefined(GetType(eFundpunkte), _MapDiagramColor) Then Return eFundpunkte.B_Light_Blue
             Return _MapDiagramColor
         End Get
         Set(value As eFundpunkte)

@@ -59,12 +59,12 @@ Public Class clsOptions
      ' Valid taxa are always included, and synonyms and invalid taxa are OR-ed into the same
      ' bracket. The closing bracket added after the flags keeps the status test a single term of
      ' the AND. Enum values are concatenated as their numbers.
-     sql.Append("AND (ID_TaxaStatus = " & clsEnums.eTaxaStatus.Gueltig)
+     sql.Append("AND (ID_TaxaStatus = " & clsEnums.eTaxaStatus.TaxaGueltig)
      If IsShowTaxaSynonyme = True Then
-       sql.Append(" OR ID_TaxaStatus = " & clsEnums.eTaxaStatus.Synonym)
+       sql.Append(" OR ID_TaxaStatus = " & clsEnums.eTaxaStatus.TaxaSynonym)
      End If
      If IsShowTaxaUngueltig = True Then
-       sql.Append(" OR ID_TaxaStatus = " & clsEnums.eTaxaStatus.Ungueltig)
+       sql.Append(" OR ID_TaxaStatus = " & clsEnums.eTaxaStatus.TaxaUngueltig)
      End If
      sql.Append(")")
      Return sql.ToString
@@ -79,12 +79,12 @@ Public Class clsOptions
    Get
      Dim sql As New System.Text.StringBuilder
      sql.Append("((tblArten.ID_Artentyp >= " & Min_ID_Artentyp & " AND tblArten.ID_Artentyp <= " & Max_ID_Artentyp & ") OR tblArten.ID_Art > 9999990) ")
-     sql.Append("AND (tblArten.ID_TaxaStatus IN (" & clsEnums.eTaxaStatus.Gueltig)
+     sql.Append("AND (tblArten.ID_TaxaStatus IN (" & clsEnums.eTaxaStatus.TaxaGueltig)
      If IsShowTaxaSynonyme = True Then
-       sql.Append(", " & clsEnums.eTaxaStatus.Synonym)
+       sql.Append(", " & clsEnums.eTaxaStatus.TaxaSynonym)
      End If
      If IsShowTaxaUngueltig = True Then
-       sql.Append(", " & clsEnums.eTaxaStatus.Ungueltig)
+       sql.Append(", " & clsEnums.eTaxaStatus.TaxaUngueltig)
      End If
      sql.Append("))")
      Return sql.ToString

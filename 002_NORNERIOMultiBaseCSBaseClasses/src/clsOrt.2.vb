@@ -592,10 +592,10 @@ Partial Public Class clsOrt
                     ' tblGeometrie.GUID_Parent, so only direct children are included.
                     sb.Append("WHERE (tblGeometrieJournal.GUID_Ort=" & FormatGUID(_GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " " & _
                                 "OR tblGeometrie.GUID_Parent=" & FormatGUID(_GUID_Ort, _App.Database.OLEDBConnection, ",", True) & ") " & _
-                                "AND ID_JournalTyp=" & enumGeometrieJournalTyp.Massnahme & " " & _
+                                "AND ID_JournalTyp=" & eOrtJournalType.Massnahme & " " & _
                                 "ORDER BY Datum DESC")
                 Else
-                    sb.Append("WHERE tblGeometrieJournal.GUID_Ort=" & FormatGUID(_GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND ID_JournalTyp=" & enumGeometrieJournalTyp.Massnahme & " ORDER BY Datum DESC")
+                    sb.Append("WHERE tblGeometrieJournal.GUID_Ort=" & FormatGUID(_GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND ID_JournalTyp=" & eOrtJournalType.Massnahme & " ORDER BY Datum DESC")
                 End If
             End If
 
@@ -641,10 +641,10 @@ Partial Public Class clsOrt
                 If AddChildOrte Then
                     sb.Append("WHERE (tblGeometrieJournal.GUID_Ort=" & FormatGUID(_GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " " & _
                                 "OR tblGeometrie.GUID_Parent=" & FormatGUID(_GUID_Ort, _App.Database.OLEDBConnection, ",", True) & ") " & _
-                                "AND ID_JournalTyp=" & enumGeometrieJournalTyp.Gefaehrdung & " " & _
+                                "AND ID_JournalTyp=" & eOrtJournalType.Gefaehrung & " " & _
                                 "ORDER BY Datum DESC")
                 Else
-                    sb.Append("WHERE tblGeometrieJournal.GUID_Ort=" & FormatGUID(_GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND ID_JournalTyp=" & enumGeometrieJournalTyp.Gefaehrdung & " ORDER BY Datum DESC")
+                    sb.Append("WHERE tblGeometrieJournal.GUID_Ort=" & FormatGUID(_GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND ID_JournalTyp=" & eOrtJournalType.Gefaehrung & " ORDER BY Datum DESC")
                 End If
             End If
 
@@ -690,10 +690,10 @@ Partial Public Class clsOrt
                 If AddChildOrte Then
                     sb.Append("WHERE (tblGeometrieJournal.GUID_Ort=" & FormatGUID(_GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " " & _
                                 "OR tblGeometrie.GUID_Parent=" & FormatGUID(_GUID_Ort, _App.Database.OLEDBConnection, ",", True) & ") " & _
-                                "AND ID_JournalTyp=" & enumGeometrieJournalTyp.Konflikt & " " & _
+                                "AND ID_JournalTyp=" & eOrtJournalType.Konflikt & " " & _
                                 "ORDER BY Datum DESC")
                 Else
-                    sb.Append("WHERE tblGeometrieJournal.GUID_Ort=" & FormatGUID(_GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND ID_JournalTyp=" & enumGeometrieJournalTyp.Konflikt & " ORDER BY Datum DESC")
+                    sb.Append("WHERE tblGeometrieJournal.GUID_Ort=" & FormatGUID(_GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND ID_JournalTyp=" & eOrtJournalType.Konflikt & " ORDER BY Datum DESC")
                 End If
             End If
 

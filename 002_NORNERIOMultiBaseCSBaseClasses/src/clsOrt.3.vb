@@ -867,11 +867,11 @@ Partial Public Class clsOrt
     Public ReadOnly Property Geometrietyp_Text As String
         Get
             Select Case Geometrietyp
-                Case eGeometryTypes.Punkt
+                Case eMapServiceLayerGeometrieType.Punkt
                     Return "Punkt"
-                Case eGeometryTypes.Polygon
+                Case eMapServiceLayerGeometrieType.Polygon
                     Return "Fläche"
-                Case eGeometryTypes.Linestring
+                Case eMapServiceLayerGeometrieType.Linie
                     Return "Linie"
                 Case Else
                     Return "unbekannt"
@@ -887,11 +887,11 @@ Partial Public Class clsOrt
             If Geometry Is Nothing Then Return 0
             Select Case Geometry.OgcGeometryType
                 Case NetTopologySuite.Geometries.OgcGeometryType.LineString, NetTopologySuite.Geometries.OgcGeometryType.MultiLineString
-                    Return eGeometryTypes.Linestring
+                    Return eMapServiceLayerGeometrieType.Linie
                 Case NetTopologySuite.Geometries.OgcGeometryType.Polygon, NetTopologySuite.Geometries.OgcGeometryType.MultiPolygon
-                    Return eGeometryTypes.Polygon
+                    Return eMapServiceLayerGeometrieType.Polygon
                 Case NetTopologySuite.Geometries.OgcGeometryType.Point, NetTopologySuite.Geometries.OgcGeometryType.MultiPoint
-                    Return eGeometryTypes.Punkt
+                    Return eMapServiceLayerGeometrieType.Punkt
             End Select
             Return 0
         End Get

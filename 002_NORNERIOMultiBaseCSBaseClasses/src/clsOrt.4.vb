@@ -221,14 +221,14 @@ Partial Public Class clsOrt
                 If (_Area = 0 Or _Length = 0 Or _Perimeter = 0) And _Geometry IsNot Nothing Then
                     If _App.NetObjects.GISFunctions.GetAreaAndLength(_Geometry, 4326, dTemp, URL1) Then
                         Select Case Geometrietyp
-                            Case eGeoObjType.Point
-                            Case eGeoObjType.Linestring
+                            Case eMapServiceLayerGeometrieType.Punkt
+                            Case eMapServiceLayerGeometrieType.Linie
                                 If _Length = 0 Then _Length = URL1
                                 ' A line has no area or perimeter, and a polygon has no length, so
                                 ' those are forced to 0 whatever was stored.
                                 _Area = 0
                                 _Perimeter = 0
-                            Case eGeoObjType.Polygon
+                            Case eMapServiceLayerGeometrieType.Polygon
                                 If _Perimeter = 0 Then _Perimeter = URL1
                                 If _Area = 0 Then _Area = dTemp
                                 _Length = 0

@@ -119,7 +119,7 @@ Partial Public Class clsOrt
 
 		' If the list is empty, all rows of this site are deleted. Otherwise, only regions that
 		' are no longer listed are deleted.
-		SQL = get_Mapping_Regionen_INSQL(False)
+		SQL = Mapping_Regionen_INSQL(False)
 
 		If SQL.Trim = "" Then
 			' Alle Regionen löschen
@@ -356,19 +356,19 @@ Partial Public Class clsOrt
 			' The tolerance sets how many raster digits are kept. Point-accurate and 300 m use
 			' none, and any tolerance not listed gets 5.
 			Select Case _ID_Toleranz
-				Case clsEnums.eToleranz.Toleranz_Punktgenau, clsEnums.eToleranz.Toleranz_300m
+				Case clsEnums.eToleranz.genau_bis_100_m, clsEnums.eToleranz.genau_100_bis_500_m
 					ToleranzRasterStellen = 0
 
-				Case clsEnums.eToleranz.Toleranz_500m, clsEnums.eToleranz.Toleranz_1000m
+				Case clsEnums.eToleranz.genau_500_bis_1000_m
 					ToleranzRasterStellen = 1
 
-				Case clsEnums.eToleranz.Toleranz_2000m
+				Case clsEnums.eToleranz.Raster_16tel_Quadrant
 					ToleranzRasterStellen = 2
 
-				Case clsEnums.eToleranz.Toleranz_3000m
+				Case clsEnums.eToleranz.Raster_4tel_Quadrant
 					ToleranzRasterStellen = 3
 
-				Case clsEnums.eToleranz.Toleranz_4000m
+				Case clsEnums.eToleranz.Raster_Quadrant
 					ToleranzRasterStellen = 4
 
 				Case Else
@@ -378,7 +378,7 @@ Partial Public Class clsOrt
 			' MTBQ is only maintained while an MTB exists.
 			If _MTB.HasValue = True Then
 				' Quadrant 0 means no quadrant, and it clears an existing MTBQ below.
-				If _ID_Toleranz = clsEnums.eToleranz.Toleranz_Punktgenau OrElse _ID_Toleranz = clsEnums.eToleranz.Toleranz_300m Then
+				If _ID_Toleranz = clsEnums.eToleranz.genau_bis_100_m OrElse _ID_Toleranz = clsEnums.eToleranz.genau_100_bis_500_m Then
 					lngTK25Quadrant = 0
 				Else
 					' Sollte ein Fundpunkt bei 1000m-Toleranz z.B. die MTB 4730 aber den Quadranten 3 haben
@@ -452,7 +452,7 @@ Partial Public Class clsOrt
 					' Raster bei Punktgenau/300m leeren, sonst neu berechnen
 					Select Case _ID_Toleranz
 						' Point-accurate and 300 m finds carry no raster.
-						Case clsEnums.eToleranz.Toleranz_Punktgenau, clsEnums.eToleranz.Toleranz_300m
+						Case clsEnums.eToleranz.genau_bis_100_m, clsEnums.eToleranz.genau_100_bis_500_m
 							NewRaster = ""
 						Case Else
 							NewRaster = _App.NetObjects.Fundpunkt(ToleranzRasterStellen)
@@ -468,7 +468,7 @@ Partial Public Class clsOrt
 				If _LAEACellCode.HasValue = True Then
 					' Raster bei Punktgenau/300m leeren, sonst neu berechnen
 					Select Case _ID_Toleranz
-						Case clsEnums.eToleranz.Toleranz_Punktgenau, clsEnums.eToleranz.Toleranz_300m
+						Case clsEnums.eToleranz.genau_bis_100_m, clsEnums.eToleranz.genau_100_bis_500_m
 							NewRasterLAEAWert = ""
 						Case Else
 							NewRasterLAEAWert = _App.NetObjects.Fundpunkt.LAEA10RasterValue(ToleranzRasterStellen)

@@ -410,7 +410,7 @@ Partial Public Class clsOrt
     ''' <summary>
     ''' Gibt die FFH-Bioregion anhand der Koordinaten zurück.
     ''' </summary>
-    Public ReadOnly Property BioGeoReg_Coords As NORNERIO.Standard.GIS.clsData.eGeometrys
+    Public ReadOnly Property BioGeoReg_Coords As clsEnums.eBioGeogrRegion
         Get
             Return _App.NetObjects.Functions.GetFFHBioReg(Me.xWGS84, Me.yWGS84)
         End Get

@@ -1027,9 +1027,9 @@ EXECUTE:
         Dim _oImageDatei As Byte()
 
         Select Case ID_ImageType
-            Case clsEnums.eReferenzArtImageType.eImage_Phaenogramm
+            Case clsEnums.eReferenzArtImageType.Phaenogramm
                 _oImage = GetPhaenogramm(ID_Art)
-            Case clsEnums.eReferenzArtImageType.eImage_Region, clsEnums.eReferenzArtImageType.eImage_Bundesland
+            Case clsEnums.eReferenzArtImageType.Landkreise, clsEnums.eReferenzArtImageType.Naturraeume, clsEnums.eReferenzArtImageType.Verbreitung, clsEnums.eReferenzArtImageType.Schutzstrategie
                 _oImage = GetRegionMap(ID_Art, ID_Bundesland, ID_ImageType)
             Case Else
                 Return False
@@ -1332,7 +1332,7 @@ UPLOAD:
                         ' on that species' next row.
                         Case clsTables.tblArtenPhaenogramm.ToLower
                             If _ListIDFields_Done.Contains(clsGlobalFunctions.NZ(Row("ID_Art"), 0)) = False Then
-                                If DoSendDataArtenImage(clsGlobalFunctions.NZ(Row("ID_Art"), 0), clsEnums.eReferenzArtImageType.eImage_Phaenogramm, 20016) = True Then
+                                If DoSendDataArtenImage(clsGlobalFunctions.NZ(Row("ID_Art"), 0), clsEnums.eReferenzArtImageType.Phaenogramm, 20016) = True Then
                                     _ListIDFields_Done.Add(clsGlobalFunctions.NZ(Row("ID_Art"), 0))
                                 End If
                             End If
@@ -1618,7 +1618,7 @@ UPLOAD:
                 .MinValueMaster = 0
                 .MaxValueMaster = _Count
                 .Increment = 1
-                .StatusImage = Application.NetObjects.RessourcenFiles.GetImage(7010)
+                .StatusImage = Application.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.Server_To_Client)
                 .IsShowStatusImage = False
                 .InfoText = "Referenzlisten werden geprüft... Bitte warten..."
                 .AllowCancel = True
@@ -2448,7 +2448,7 @@ UPLOAD:
                 .MaxValue = 100
                 .Increment = 1
                 .IncrementMaster = 1
-                .StatusImage = Application.NetObjects.RessourcenFiles.GetImage(7010)
+                .StatusImage = Application.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.Server_To_Client)
                 .IsShowStatusImage = False
                 .InfoText = "Referenzlisten werden neu geladen... Bitte warten..."
                 .AllowCancel = True
@@ -2576,7 +2576,7 @@ UPLOAD:
                 .MaxValue = 100
                 .Increment = 1
                 .IncrementMaster = 1
-                .StatusImage = Application.NetObjects.RessourcenFiles.GetImage(7010)
+                .StatusImage = Application.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.Server_To_Client)
                 .IsShowStatusImage = False
                 .InfoText = "Referenzlisten werden aktualisiert... Bitte warten..."
                 .AllowCancel = True

@@ -846,7 +846,7 @@ Public Class clsRegion
 		End If
 
 
-		Return Standard.Components.clsGlobalFunctions.CanEditRegion(_App, GUID_Region, GUID_User, CanEditText)
+		Return NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.CanEditRegion(_App, GUID_Region, GUID_User, CanEditText)
 
 
 	End Function
@@ -859,7 +859,7 @@ Public Class clsRegion
 		End If
 
 
-		Return Standard.Components.clsGlobalFunctions.CanDeleteRegion(_App, GUID_Region, GUID_User, CanDeleteText)
+		Return NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.CanDeleteRegion(_App, GUID_Region, GUID_User, CanDeleteText)
 
 
 	End Function

@@ -451,6 +451,7 @@ Public Class clsUser
     ''' </summary>
     Public Function CreateAdmin(DoReset As Boolean) As eCreateAdminStatus
         If Connection Is Nothing Then Return eCreateAdminStatus.NoConnection
+        If Not _App.NetObjects.Access.ExistTable(Connection, "tblUser", Nothing, False) Then Return eCreateAdminStatus.HasError
         Dim Admin As New clsUser(_App)
         If Admin.LoadAdmin() AndAlso Not DoReset Then Return eCreateAdminStatus.AdminExists
         With Admin

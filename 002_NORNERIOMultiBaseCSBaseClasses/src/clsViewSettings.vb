@@ -18,7 +18,7 @@ Public Class clsViewSettings
     Public Property ListItemFont As eListItemFont = eListItemFont.MicrosoftSansSerif
     Public Property ListItemSize As eListItemSize = eListItemSize.Small
 
-    Public Property RasterType As eRasterType = eRasterType.TopPlusOpen
+    Public Property RasterType As eRasterType = eRasterType.Germany_TK_25
     Public Property Notation As eNotationGeographischeKoordinaten = eNotationGeographischeKoordinaten.Grad_Minute_Sekunde
 
     Public Property IsShowOrteUndGebieteIcon As Boolean = True

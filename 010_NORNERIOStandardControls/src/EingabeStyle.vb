@@ -29,6 +29,8 @@ Public Class EingabeStyle
 
     Public Enum eButtonImage
         Points = 1
+        Hide = 2
+        Dropdown = 3
     End Enum
 
     ''' <summary>
@@ -42,6 +44,8 @@ Public Class EingabeStyle
         DropDownList = 3
         DropDownListExt = 4
         Datum = 5
+        File = Textbox
+        EMail = Textbox
     End Enum
 
     ''' <summary>
@@ -51,6 +55,9 @@ Public Class EingabeStyle
     Public Enum eCheckListItemsMode
         CancelEvent = 1
         UseFirst = 2
+        Off = 3
+        GrayBackColor = 4
+        Suggest = 5
     End Enum
 
     ''' <summary>
@@ -1102,6 +1109,8 @@ Public Class EingabeStyle
             Select Case _ButtonImage
                 Case eButtonImage.Points
                     Me.btnEingabe.Values.Image = My.Resources._3Point
+                Case eButtonImage.Hide
+                    Me.btnEingabe.Values.Image = Nothing
             End Select
             Select Case _Type
                 Case eType.Textbox

@@ -56,6 +56,7 @@ Partial Public Class GridGroupingEx
 
 #Region "Properties,public"
     Public Property FilterBarModus As eFilterBarModus = eFilterBarModus.Extended
+    Public Property ExportFileName As String = ""
 
     Public Property IsUseInternColumnRemove As Boolean = False
 

@@ -56,6 +56,7 @@ Public Enum eIcons As Integer
     del_information = 129   ' information.png
     Hazard = 134            ' sign_warning.png
     del_alert = 134         ' sign_warning.png
+    Clipboard = 138         ' clipboard.png
     lamp_on = 143           ' lightbulb_on.png
     Group = 156             ' businesspeople.png
     Copy = 164              ' copy.png

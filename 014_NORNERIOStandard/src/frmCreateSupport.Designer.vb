@@ -166,7 +166,7 @@ Partial Class frmCreateSupport
         Me.txtZeit.TextActiveBackColor = System.Drawing.Color.White
         Me.txtZeit.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
         Me.txtZeit.TextBackColor = System.Drawing.Color.White
-        Me.txtZeit.Type = NORNERIO.Standard.Controls.EingabeStyle.eType.Combobox
+        Me.txtZeit.Type = NORNERIO.Standard.Controls.EingabeStyle.eType.DropDown
         Me.txtZeit.UseSystemPasswortChar = False
         Me.txtZeit.Value = ""
         Me.txtZeit.ValueMember = ""
@@ -212,7 +212,7 @@ Partial Class frmCreateSupport
         Me.txtFestnetz.TextActiveBackColor = System.Drawing.Color.White
         Me.txtFestnetz.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
         Me.txtFestnetz.TextBackColor = System.Drawing.Color.White
-        Me.txtFestnetz.Type = NORNERIO.Standard.Controls.EingabeStyle.eType.Text
+        Me.txtFestnetz.Type = NORNERIO.Standard.Controls.EingabeStyle.eType.Textbox
         Me.txtFestnetz.UseSystemPasswortChar = False
         Me.txtFestnetz.Value = ""
         Me.txtFestnetz.ValueMember = ""
@@ -258,7 +258,7 @@ Partial Class frmCreateSupport
         Me.txtInstitution.TextActiveBackColor = System.Drawing.Color.White
         Me.txtInstitution.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
         Me.txtInstitution.TextBackColor = System.Drawing.Color.White
-        Me.txtInstitution.Type = NORNERIO.Standard.Controls.EingabeStyle.eType.Text
+        Me.txtInstitution.Type = NORNERIO.Standard.Controls.EingabeStyle.eType.Textbox
         Me.txtInstitution.UseSystemPasswortChar = False
         Me.txtInstitution.Value = ""
         Me.txtInstitution.ValueMember = ""
@@ -304,7 +304,7 @@ Partial Class frmCreateSupport
         Me.txtNachname.TextActiveBackColor = System.Drawing.Color.White
         Me.txtNachname.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
         Me.txtNachname.TextBackColor = System.Drawing.Color.White
-        Me.txtNachname.Type = NORNERIO.Standard.Controls.EingabeStyle.eType.Text
+        Me.txtNachname.Type = NORNERIO.Standard.Controls.EingabeStyle.eType.Textbox
         Me.txtNachname.UseSystemPasswortChar = False
         Me.txtNachname.Value = ""
         Me.txtNachname.ValueMember = ""
@@ -350,7 +350,7 @@ Partial Class frmCreateSupport
         Me.txtVorname.TextActiveBackColor = System.Drawing.Color.White
         Me.txtVorname.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
         Me.txtVorname.TextBackColor = System.Drawing.Color.White
-        Me.txtVorname.Type = NORNERIO.Standard.Controls.EingabeStyle.eType.Text
+        Me.txtVorname.Type = NORNERIO.Standard.Controls.EingabeStyle.eType.Textbox
         Me.txtVorname.UseSystemPasswortChar = False
         Me.txtVorname.Value = ""
         Me.txtVorname.ValueMember = ""
@@ -396,7 +396,7 @@ Partial Class frmCreateSupport
         Me.txtAnrede.TextActiveBackColor = System.Drawing.Color.White
         Me.txtAnrede.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
         Me.txtAnrede.TextBackColor = System.Drawing.Color.White
-        Me.txtAnrede.Type = NORNERIO.Standard.Controls.EingabeStyle.eType.Combobox
+        Me.txtAnrede.Type = NORNERIO.Standard.Controls.EingabeStyle.eType.DropDown
         Me.txtAnrede.UseSystemPasswortChar = False
         Me.txtAnrede.Value = ""
         Me.txtAnrede.ValueMember = ""
@@ -442,7 +442,7 @@ Partial Class frmCreateSupport
         Me.txtBereich.TextActiveBackColor = System.Drawing.Color.White
         Me.txtBereich.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
         Me.txtBereich.TextBackColor = System.Drawing.Color.White
-        Me.txtBereich.Type = NORNERIO.Standard.Controls.EingabeStyle.eType.Combobox
+        Me.txtBereich.Type = NORNERIO.Standard.Controls.EingabeStyle.eType.DropDown
         Me.txtBereich.UseSystemPasswortChar = False
         Me.txtBereich.Value = ""
         Me.txtBereich.ValueMember = ""
@@ -488,7 +488,7 @@ Partial Class frmCreateSupport
         Me.txtEMail.TextActiveBackColor = System.Drawing.Color.White
         Me.txtEMail.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
         Me.txtEMail.TextBackColor = System.Drawing.Color.White
-        Me.txtEMail.Type = NORNERIO.Standard.Controls.EingabeStyle.eType.Text
+        Me.txtEMail.Type = NORNERIO.Standard.Controls.EingabeStyle.eType.Textbox
         Me.txtEMail.UseSystemPasswortChar = False
         Me.txtEMail.Value = ""
         Me.txtEMail.ValueMember = ""
@@ -545,7 +545,7 @@ Partial Class frmCreateSupport
         Me.txtThema.TextActiveBackColor = System.Drawing.Color.White
         Me.txtThema.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
         Me.txtThema.TextBackColor = System.Drawing.Color.White
-        Me.txtThema.Type = NORNERIO.Standard.Controls.EingabeStyle.eType.Text
+        Me.txtThema.Type = NORNERIO.Standard.Controls.EingabeStyle.eType.Textbox
         Me.txtThema.UseSystemPasswortChar = False
         Me.txtThema.Value = ""
         Me.txtThema.ValueMember = ""

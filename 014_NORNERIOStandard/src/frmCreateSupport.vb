@@ -320,7 +320,7 @@ Public Class frmCreateSupport
             FileList.MaxFileSize = cMaxAttachmentSize
 
             cmdFileAdd.Image = oRessource.GetImage(NORNERIO.Standard.Ressourcen16.eIcons.File)
-            cmdFileDelete.Image = oRessource.GetImage(NORNERIO.Standard.Ressourcen16.eIcons.Nofile)
+            cmdFileDelete.Image = oRessource.GetImage(NORNERIO.Standard.Ressourcen16.eIcons.RemoveItem)
 
         Catch ex As Exception
 
@@ -350,7 +350,7 @@ Public Class frmCreateSupport
                 For Each sFile In .FileNames
                     Dim eResult As NORNERIO.Standard.Controls.FileListStyle.eAddFileResult = FileList.AddFile(sFile)
                     Select Case eResult
-                        Case NORNERIO.Standard.Controls.FileListStyle.eAddFileResult.MaxFileSizeReached
+                        Case NORNERIO.Standard.Controls.FileListStyle.eAddFileResult.FileSizeReached
                             MessageBox.Show("Die maximale Dateigröße für die Anlagen wurde erreicht.", AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                             Exit Sub
                     End Select

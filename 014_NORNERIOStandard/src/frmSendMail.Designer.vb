@@ -55,7 +55,7 @@ Partial Class frmSendMail
         Me.txtEmpfaengerAdress.AllowedChars = ""
         Me.txtEmpfaengerAdress.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtEmpfaengerAdress.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtEmpfaengerAdress.ButtonImage = NORNERIO.Standard.Controls.EingabeStyle.eButtonImage.Browse
+        Me.txtEmpfaengerAdress.ButtonImage = NORNERIO.Standard.Controls.EingabeStyle.eButtonImage.Points
         Me.txtEmpfaengerAdress.ButtonTabStop = False
         Me.txtEmpfaengerAdress.ButtonToolTip = ""
         Me.txtEmpfaengerAdress.CheckListItemsMode = NORNERIO.Standard.Controls.EingabeStyle.eCheckListItemsMode.Suggest
@@ -106,7 +106,7 @@ Partial Class frmSendMail
         Me.txtAttachment.AllowedChars = ""
         Me.txtAttachment.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAttachment.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAttachment.ButtonImage = NORNERIO.Standard.Controls.EingabeStyle.eButtonImage.Browse
+        Me.txtAttachment.ButtonImage = NORNERIO.Standard.Controls.EingabeStyle.eButtonImage.Points
         Me.txtAttachment.ButtonTabStop = False
         Me.txtAttachment.ButtonToolTip = ""
         Me.txtAttachment.CheckListItemsMode = NORNERIO.Standard.Controls.EingabeStyle.eCheckListItemsMode.Suggest
@@ -149,7 +149,7 @@ Partial Class frmSendMail
         Me.txtSubject.AllowedChars = ""
         Me.txtSubject.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtSubject.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtSubject.ButtonImage = NORNERIO.Standard.Controls.EingabeStyle.eButtonImage.Browse
+        Me.txtSubject.ButtonImage = NORNERIO.Standard.Controls.EingabeStyle.eButtonImage.Points
         Me.txtSubject.ButtonTabStop = False
         Me.txtSubject.ButtonToolTip = ""
         Me.txtSubject.CheckListItemsMode = NORNERIO.Standard.Controls.EingabeStyle.eCheckListItemsMode.Suggest
@@ -192,7 +192,7 @@ Partial Class frmSendMail
         Me.txtEmpfaengerName.AllowedChars = ""
         Me.txtEmpfaengerName.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtEmpfaengerName.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtEmpfaengerName.ButtonImage = NORNERIO.Standard.Controls.EingabeStyle.eButtonImage.Browse
+        Me.txtEmpfaengerName.ButtonImage = NORNERIO.Standard.Controls.EingabeStyle.eButtonImage.Points
         Me.txtEmpfaengerName.ButtonTabStop = False
         Me.txtEmpfaengerName.ButtonToolTip = ""
         Me.txtEmpfaengerName.CheckListItemsMode = NORNERIO.Standard.Controls.EingabeStyle.eCheckListItemsMode.Suggest

@@ -18,7 +18,7 @@ Imports NORNERIO.Standard.Components
 Public Class frmShowLogs
 	Inherits System.Windows.Forms.Form
 
-	Private mConnection As SqlConnection
+	Private mConnection As Object
 	Private mLogTableName As String
 	Private mAppTitle As String
 	Private mShowLogType As eLogType
@@ -43,16 +43,16 @@ Public Class frmShowLogs
 		End Set
 	End Property
 
-	Property Connection() As SqlConnection
+	Property Connection() As Object
 		Get
 			Return mConnection
 		End Get
-		Set(ByVal value As SqlConnection)
+		Set(ByVal value As Object)
 			mConnection = value
 		End Set
 	End Property
 
-	Public Sub New(ByVal Connection As SqlClient.SqlConnection, ByVal LogTableName As String, ByVal AppTitle As String, Optional ByVal AppHelpPath As String = "", Optional ByVal HelpTopicId As String = "")
+	Public Sub New(ByVal Connection As Object, ByVal LogTableName As String, ByVal AppTitle As String, Optional ByVal AppHelpPath As String = "", Optional ByVal HelpTopicId As String = "")
 
 		' Dieser Aufruf ist für den Designer erforderlich.
 		Me.InitializeComponent()
@@ -81,7 +81,7 @@ Public Class frmShowLogs
 		Me.Splitter2.SplitterDistance = Registry.Get34uFormSetting(mAppTitle, Me.Name, "Splitter2", Me.Splitter.Panel2.Height - 100)
 
 		Dim Ressources As New clsRessources
-		Me.Icon = Ressources.GetIcon(eIcons.EventProperties_828)
+		Me.Icon = Ressources.GetIcon(eIcons.Clipboard)
 
 		FillLogItems()
 
@@ -104,33 +104,33 @@ Public Class frmShowLogs
 
 		NewListItem = New ListViewItem
 		With NewListItem
-			.Tag = eLogType.Logon
+			.Tag = eLogType.LoginUser
 			.Text = "Benutzeranmeldung"
-			.ImageKey = Me.GetImageKey(eLogType.Logon)
+			.ImageKey = Me.GetImageKey(eLogType.LoginUser)
 		End With
 		Me.lst_LogTypes.Items.Add(NewListItem)
 
 		NewListItem = New ListViewItem
 		With NewListItem
-			.Tag = eLogType.Info
+			.Tag = eLogType.Information
 			.Text = "Informationen"
-			.ImageKey = Me.GetImageKey(eLogType.Info)
+			.ImageKey = Me.GetImageKey(eLogType.Information)
 		End With
 		Me.lst_LogTypes.Items.Add(NewListItem)
 
 		NewListItem = New ListViewItem
 		With NewListItem
-			.Tag = eLogType.Warning
+			.Tag = eLogType.Alert
 			.Text = "Warnmeldungen"
-			.ImageKey = Me.GetImageKey(eLogType.Warning)
+			.ImageKey = Me.GetImageKey(eLogType.Alert)
 		End With
 		Me.lst_LogTypes.Items.Add(NewListItem)
 
 		NewListItem = New ListViewItem
 		With NewListItem
-			.Tag = eLogType.Error_
+			.Tag = eLogType.ErrorMsg
 			.Text = "Fehlermeldungen"
-			.ImageKey = Me.GetImageKey(eLogType.Error_)
+			.ImageKey = Me.GetImageKey(eLogType.ErrorMsg)
 		End With
 		Me.lst_LogTypes.Items.Add(NewListItem)
 
@@ -212,22 +212,24 @@ Public Class frmShowLogs
 		' HistoricalInfo, Logon also brings in UserInfo, and any other value, including the -1 of
 		' "Alle Ereignisse", selects all six types.
 		Select Case Me.mShowLogType
-			Case eLogType.Info
-				FilterString = eLogType.Info & "," & eLogType.HistoricalInfo
-			Case eLogType.Logon
-				FilterString = eLogType.Logon & "," & eLogType.UserInfo
-			Case eLogType.Warning
-				FilterString = eLogType.Warning
-			Case eLogType.Error_
-				FilterString = eLogType.Error_
+			Case eLogType.Information
+				FilterString = eLogType.Information & "," & eLogType.UpdateInfo
+			Case eLogType.LoginUser
+				FilterString = eLogType.LoginUser & "," & eLogType.LoginError
+			Case eLogType.Alert
+				FilterString = eLogType.Alert
+			Case eLogType.ErrorMsg
+				FilterString = eLogType.ErrorMsg
 			Case Else
-				FilterString = eLogType.Info & "," & eLogType.HistoricalInfo & "," & eLogType.UserInfo & "," & eLogType.Logon & "," & eLogType.Warning & "," & eLogType.Error_
+				FilterString = eLogType.Information & "," & eLogType.UpdateInfo & "," & eLogType.LoginError & "," & eLogType.LoginUser & "," & eLogType.Alert & "," & eLogType.ErrorMsg
 		End Select
 
 		DBMS = Access.DBMS(Me.mConnection)
 		' The two commands differ only in writing TOP(10000) or TOP 10000. Either way, at most the
 		' 10000 newest rows by Date are shown.
-		If DBMS = eDBMS.eSQLServerCompact Then
+		If DBMS = eDBMS.ePostGreSQL Then
+			SQLCommand = "SELECT ID_Type,Date,LogText,Username,ID_Log,Obj,Func FROM " & mLogTableName & " WHERE ID_Type IN (" & FilterString & ") ORDER BY Date DESC LIMIT 10000"
+		ElseIf DBMS = eDBMS.eSQLServerCompact Then
 			SQLCommand = "SELECT TOP(10000) ID_Type,Date,LogText,Username,ID_Log,Obj,Func FROM " & mLogTableName & " WHERE ID_Type IN (" & FilterString & ") ORDER BY Date DESC"
 		Else
 			SQLCommand = "SELECT TOP 10000 ID_Type,Date,LogText,Username,ID_Log,Obj,Func FROM " & mLogTableName & " WHERE ID_Type IN (" & FilterString & ") ORDER BY Date DESC"
@@ -238,20 +240,20 @@ Public Class frmShowLogs
 			NewRow = LogTable.Rows.Add(New Object() {})
 
 			Select Case CInt(DataSet.Tables(0).Rows(row).Item("ID_Type"))
-				Case eLogType.Warning
-					NewRow.Item("Img") = Ressources.GetArray(eIcons.StatusPending_830, Drawing.Imaging.ImageFormat.Png)
-				Case eLogType.Error_
-					NewRow.Item("Img") = Ressources.GetArray(eIcons.Delete_755, Drawing.Imaging.ImageFormat.Png)
-				Case eLogType.Logon
-					NewRow.Item("Img") = Ressources.GetArray(eIcons.BookKey_833, Drawing.Imaging.ImageFormat.Png)
-				Case eLogType.UserInfo
-					NewRow.Item("Img") = Ressources.GetArray(eIcons.Delete_755, Drawing.Imaging.ImageFormat.Png)
-				Case eLogType.Info
-					NewRow.Item("Img") = Ressources.GetArray(eIcons.StatusAnnotations_780, Drawing.Imaging.ImageFormat.Png)
-				Case eLogType.HistoricalInfo
-					NewRow.Item("Img") = Ressources.GetArray(eIcons.StatusAnnotations_780, Drawing.Imaging.ImageFormat.Png)
+				Case eLogType.Alert
+					NewRow.Item("Img") = Ressources.GetArray(eIcons.Hazard, Drawing.Imaging.ImageFormat.Png)
+				Case eLogType.ErrorMsg
+					NewRow.Item("Img") = Ressources.GetArray(eIcons.[Error], Drawing.Imaging.ImageFormat.Png)
+				Case eLogType.LoginUser
+					NewRow.Item("Img") = Ressources.GetArray(eIcons.LicenseKey, Drawing.Imaging.ImageFormat.Png)
+				Case eLogType.LoginError
+					NewRow.Item("Img") = Ressources.GetArray(eIcons.[Error], Drawing.Imaging.ImageFormat.Png)
+				Case eLogType.Information
+					NewRow.Item("Img") = Ressources.GetArray(eIcons.InformationHS16, Drawing.Imaging.ImageFormat.Png)
+				Case eLogType.UpdateInfo
+					NewRow.Item("Img") = Ressources.GetArray(eIcons.InformationHS16, Drawing.Imaging.ImageFormat.Png)
 				Case Else
-					NewRow.Item("Img") = Ressources.GetArray(eIcons.EventProperties_828, Drawing.Imaging.ImageFormat.Png)
+					NewRow.Item("Img") = Ressources.GetArray(eIcons.Clipboard, Drawing.Imaging.ImageFormat.Png)
 			End Select
 
 			' Only the short date string goes into the DateTime column, so the time of day is lost
@@ -305,21 +307,21 @@ Public Class frmShowLogs
 		Me.DataGridFilterExtender.DataGridView = Me.DataGridViewLogs
 
 		Select Case Me.mShowLogType
-			Case eLogType.Logon
+			Case eLogType.LoginUser
 				Me.HeaderGroupLogs.ValuesPrimary.Heading = "Benutzeranmeldung"
-				Me.HeaderGroupLogs.ValuesPrimary.Image = Ressources.GetImage(eIcons.Dialogpassword_454)
-			Case eLogType.Info
+				Me.HeaderGroupLogs.ValuesPrimary.Image = Ressources.GetImage(eIcons.Key)
+			Case eLogType.Information
 				Me.HeaderGroupLogs.ValuesPrimary.Heading = "Informationen"
-				Me.HeaderGroupLogs.ValuesPrimary.Image = Ressources.GetImage(eIcons.StatusAnnotations_780)
-			Case eLogType.Warning
+				Me.HeaderGroupLogs.ValuesPrimary.Image = Ressources.GetImage(eIcons.InformationHS16)
+			Case eLogType.Alert
 				Me.HeaderGroupLogs.ValuesPrimary.Heading = "Warnmeldungen"
-				Me.HeaderGroupLogs.ValuesPrimary.Image = Ressources.GetImage(eIcons.StatusPending_830)
-			Case eLogType.Error_
+				Me.HeaderGroupLogs.ValuesPrimary.Image = Ressources.GetImage(eIcons.Hazard)
+			Case eLogType.ErrorMsg
 				Me.HeaderGroupLogs.ValuesPrimary.Heading = "Fehlermeldungen"
-				Me.HeaderGroupLogs.ValuesPrimary.Image = Ressources.GetImage(eIcons.Delete_755)
+				Me.HeaderGroupLogs.ValuesPrimary.Image = Ressources.GetImage(eIcons.[Error])
 			Case Else
 				Me.HeaderGroupLogs.ValuesPrimary.Heading = "Alle Ereignisse"
-				Me.HeaderGroupLogs.ValuesPrimary.Image = Ressources.GetImage(eIcons.EventProperties_828)
+				Me.HeaderGroupLogs.ValuesPrimary.Image = Ressources.GetImage(eIcons.Clipboard)
 		End Select
 
 		With Me.HeaderGroupLogs.ValuesSecondary
@@ -403,17 +405,17 @@ Public Class frmShowLogs
 	''' </summary>
 	Private Function GetImageKey(ByVal Type As eLogType) As String
 		Select Case Type
-			Case eLogType.Warning
+			Case eLogType.Alert
 				Return "sign_warning.png"
-			Case eLogType.Error_
+			Case eLogType.ErrorMsg
 				Return "error.png"
-			Case eLogType.Info
+			Case eLogType.Information
 				Return "information.png"
-			Case eLogType.UserInfo
+			Case eLogType.LoginError
 				Return "key1.png"
-			Case eLogType.Logon
+			Case eLogType.LoginUser
 				Return "key1.png"
-			Case eLogType.HistoricalInfo
+			Case eLogType.UpdateInfo
 				Return "information.png"
 			Case Else
 				Return "clipboard.png"

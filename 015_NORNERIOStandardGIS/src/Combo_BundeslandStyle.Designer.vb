@@ -34,7 +34,7 @@ Partial Class Combo_BundeslandStyle
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.cboBundesland.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboBundesland.ButtonToolTip = ""
-        Me.cboBundesland.CheckListItemsMode = NORNERIO.Standard.Controls.EingabeStyle.eCheckListItemsMode.OverwriteNotFittingValues
+        Me.cboBundesland.CheckListItemsMode = NORNERIO.Standard.Controls.EingabeStyle.eCheckListItemsMode.UseFirst
         Me.cboBundesland.Datasource = Nothing
         Me.cboBundesland.DisplayMember = ""
         Me.cboBundesland.DisplayText = ""
@@ -60,7 +60,7 @@ Partial Class Combo_BundeslandStyle
         Me.cboBundesland.TabIndex = 0
         Me.cboBundesland.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
         Me.cboBundesland.TextBackColor = System.Drawing.Color.White
-        Me.cboBundesland.Type = NORNERIO.Standard.Controls.EingabeStyle.eType.ComboBox
+        Me.cboBundesland.Type = NORNERIO.Standard.Controls.EingabeStyle.eType.DropDown
         Me.cboBundesland.UseSystemPasswortChar = False
         Me.cboBundesland.Value = ""
         Me.cboBundesland.ValueMember = ""

@@ -34,7 +34,7 @@ Partial Class Combo_EPSGStyle
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.cboEPSG.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboEPSG.ButtonToolTip = ""
-        Me.cboEPSG.CheckListItemsMode = NORNERIO.Standard.Controls.EingabeStyle.eCheckListItemsMode.OverwriteNotFittingValues
+        Me.cboEPSG.CheckListItemsMode = NORNERIO.Standard.Controls.EingabeStyle.eCheckListItemsMode.UseFirst
         Me.cboEPSG.Datasource = Nothing
         Me.cboEPSG.DisplayMember = ""
         Me.cboEPSG.DisplayText = ""
@@ -60,7 +60,7 @@ Partial Class Combo_EPSGStyle
         Me.cboEPSG.TabIndex = 1
         Me.cboEPSG.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
         Me.cboEPSG.TextBackColor = System.Drawing.Color.White
-        Me.cboEPSG.Type = NORNERIO.Standard.Controls.EingabeStyle.eType.ComboBox
+        Me.cboEPSG.Type = NORNERIO.Standard.Controls.EingabeStyle.eType.DropDown
         Me.cboEPSG.UseSystemPasswortChar = False
         Me.cboEPSG.Value = ""
         Me.cboEPSG.ValueMember = ""

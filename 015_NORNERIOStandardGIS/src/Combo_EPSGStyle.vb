@@ -129,11 +129,11 @@ Public Class Combo_EPSGStyle
         Try
             Me.cboEPSG.Clear()
             Me.cboEPSG.IsSorted = True
-            values = System.Enum.GetValues(GetType(clsCoordinateSystem.eKnownEPSGSystems))
+            values = System.Enum.GetValues(GetType(clsCoordinateSystems.eKnownEPSGSystems))
             obj = New clsCoordinateSystem
             For Each item In values
                 If IsSystemValid(item) Then
-                    obj.EPSG = item
+                    obj.FromEPSG(item)
                     Me.cboEPSG.AddItem(obj.EPSG.ToString, obj.Name)
 
                 End If
@@ -154,11 +154,11 @@ Public Class Combo_EPSGStyle
         Me.FillSystems()
         ' The list must be filled first so that the default WGS 84 entry exists when it is
         ' selected.
-        Me.EPSG = clsCoordinateSystem.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84
+        Me.EPSG = clsCoordinateSystems.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84
     End Sub
 
     <System.ComponentModel.Browsable(False)>
-    Public Property EPSG() As clsCoordinateSystem.eKnownEPSGSystems
+    Public Property EPSG() As clsCoordinateSystems.eKnownEPSGSystems
         Get
             Try
                 Dim obj As clsCoordinateSystem
@@ -171,15 +171,15 @@ Public Class Combo_EPSGStyle
                     If obj.EPSG Then Return obj.EPSG
 
                 End If
-                Return clsCoordinateSystem.eKnownEPSGSystems.Unbekannt
+                Return clsCoordinateSystems.eKnownEPSGSystems.Unbekannt
             Catch ex As Exception
-                Return clsCoordinateSystem.eKnownEPSGSystems.Unbekannt
+                Return clsCoordinateSystems.eKnownEPSGSystems.Unbekannt
 
             End Try
         End Get
-        Set(ByVal value As clsCoordinateSystem.eKnownEPSGSystems)
+        Set(ByVal value As clsCoordinateSystems.eKnownEPSGSystems)
             ' Unbekannt keeps the current selection rather than clearing it.
-            If value = clsCoordinateSystem.eKnownEPSGSystems.Unbekannt Then Exit Property
+            If value = clsCoordinateSystems.eKnownEPSGSystems.Unbekannt Then Exit Property
             Try
                 Me.cboEPSG.Value = value
             Catch ex As Exception

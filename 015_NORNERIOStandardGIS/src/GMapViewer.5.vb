@@ -127,7 +127,7 @@ Partial Public Class GMapViewer
     Me.stlCoordinates.Text = ""
     Me.stlReferenzsystem.Text = ""
 
-    Me.picNoMap.Image = _Ressourcen.GetImage(RessourcenFiles.eIcons.MapNotAviable)
+    Me.picNoMap.Image = _Ressourcen.GetImage(RessourcenFiles.eIcons.Maps_Gray)
 
     Me.Panel_NoMap.Dock = DockStyle.Fill
     ' The no-map panel fills the control and is shown until a map is available.

@@ -432,7 +432,7 @@ Partial Class GMapViewer
         Me.txtMessureArea.ButtonTabStop = False
         Me.txtMessureArea.ButtonToolTip = "Layer abfragen..."
         Me.txtMessureArea.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtMessureArea.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Strategy1
+        Me.txtMessureArea.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtMessureArea.ContextMenuInt = Nothing
         Me.txtMessureArea.DisplayMember = ""
         Me.txtMessureArea.DisplayText = ""
@@ -479,7 +479,7 @@ Partial Class GMapViewer
         Me.txtMessureArea.TextColor = System.Drawing.Color.Black
         Me.txtMessureArea.TextReadOnlyBackColor = System.Drawing.Color.White
         Me.txtMessureArea.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtMessureArea.Type = NORNERIO.Standard.Controls.Eingabe.eType.Standard
+        Me.txtMessureArea.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtMessureArea.Value = ""
         Me.txtMessureArea.ValueMember = ""
         '
@@ -498,7 +498,7 @@ Partial Class GMapViewer
         Me.txtMessureLength.ButtonTabStop = False
         Me.txtMessureLength.ButtonToolTip = "Layer abfragen..."
         Me.txtMessureLength.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtMessureLength.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Strategy1
+        Me.txtMessureLength.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtMessureLength.ContextMenuInt = Nothing
         Me.txtMessureLength.DisplayMember = ""
         Me.txtMessureLength.DisplayText = ""
@@ -545,7 +545,7 @@ Partial Class GMapViewer
         Me.txtMessureLength.TextColor = System.Drawing.Color.Black
         Me.txtMessureLength.TextReadOnlyBackColor = System.Drawing.Color.White
         Me.txtMessureLength.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtMessureLength.Type = NORNERIO.Standard.Controls.Eingabe.eType.Standard
+        Me.txtMessureLength.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtMessureLength.Value = ""
         Me.txtMessureLength.ValueMember = ""
         '

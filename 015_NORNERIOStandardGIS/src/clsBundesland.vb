@@ -28,7 +28,7 @@ Public Class clsBundesland
         {eBundeslaender.Thüringen, {9.88, 50.2, 12.65, 51.65}},
         {eBundeslaender.Deutschland, {5.87, 47.27, 15.04, 55.06}}}
 
-    Private ReadOnly _Bundesland As eBundeslaender
+    Private _Bundesland As eBundeslaender
     Private _TK25 As List(Of Integer) = Nothing
     Private _LAEA10 As List(Of Integer) = Nothing
     Private _LAEA1 As List(Of Integer) = Nothing
@@ -38,10 +38,13 @@ Public Class clsBundesland
         _Bundesland = Bundesland
     End Sub
 
-    Public ReadOnly Property Bundesland As eBundeslaender
+    Public Property Bundesland As eBundeslaender
         Get
             Return _Bundesland
         End Get
+        Set(value As eBundeslaender)
+            If value <> _Bundesland Then _Bundesland = value : _TK25 = Nothing : _LAEA10 = Nothing : _LAEA1 = Nothing
+        End Set
     End Property
 
     Public ReadOnly Property Name As String

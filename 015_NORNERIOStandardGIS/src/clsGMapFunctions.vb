@@ -15,6 +15,7 @@ Public Class clsGMapFunctions
     ''' when no provider id matches, and 0 names no member.
     ''' </summary>
     Public Enum eStandardWebTileMaps
+        NoDefinition = 0
         OpenStreetMapProvider = 1
         OviMapProvider = 2
         OviHybridMapProvider = 3

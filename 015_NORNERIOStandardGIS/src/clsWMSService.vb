@@ -67,6 +67,14 @@ Public Class clsWMSService
     Public Property xMaxWGS84 As Double = 0
     Public Property yMaxWGS84 As Double = 0
     Public Property Proxy As clsProxyProperties = Nothing
+    ''' <summary>Deckkraft des Dienstes als Bruchteil (0 bis 1).</summary>
+    Public Property Opacity As Double = 1
+    Public Property ID_Sort As Integer = 0
+    Public Property Abstract As String = ""
+    Public Property Fees As String = ""
+    Public Property AccessConstraints As String = ""
+    Public Property AllSRS As String = ""
+    Public Property AllFormat As String = ""
 
     ''' <summary>Benutzername für die Anmeldung am Dienst.</summary>
     Public ReadOnly Property UsernameIntern As String
@@ -179,6 +187,14 @@ Public Class clsWMSService
     Public ReadOnly Property ImageValid As Boolean
         Get
             Return _Image IsNot Nothing AndAlso _ImageErrorText = ""
+        End Get
+    End Property
+
+    ''' <summary>Holt ein Probebild über das ganze Gebiet des Dienstes (WGS84-Gebiet im Dienstsystem); Nothing, wenn keins kommt.</summary>
+    Public ReadOnly Property ImageTest As Image
+        Get
+            SetArea(ServiceExtent, PROJ4)
+            Return _Image
         End Get
     End Property
 
@@ -380,6 +396,8 @@ Public Class clsWMSService
         LayerType = CType(I("LayerType"), eLayerType) : AuthType = CType(I("AuthType"), eAuthType)
         ScaleHint_Min = D("ScaleHint_Min") : ScaleHint_Max = D("ScaleHint_Max")
         xMinWGS84 = D("xMinWGS84") : yMinWGS84 = D("yMinWGS84") : xMaxWGS84 = D("xMaxWGS84") : yMaxWGS84 = D("yMaxWGS84")
+        If V("Opacity") <> "" Then Opacity = D("Opacity")
+        ID_Sort = I("ID_Sort")
     End Sub
 
     Public Sub ToFile(FileName As String)
@@ -395,7 +413,8 @@ Public Class clsWMSService
             New XElement("AuthType", CInt(AuthType)),
             New XElement("ScaleHint_Min", ScaleHint_Min.ToString(ci)), New XElement("ScaleHint_Max", ScaleHint_Max.ToString(ci)),
             New XElement("xMinWGS84", xMinWGS84.ToString(ci)), New XElement("yMinWGS84", yMinWGS84.ToString(ci)),
-            New XElement("xMaxWGS84", xMaxWGS84.ToString(ci)), New XElement("yMaxWGS84", yMaxWGS84.ToString(ci)))
+            New XElement("xMaxWGS84", xMaxWGS84.ToString(ci)), New XElement("yMaxWGS84", yMaxWGS84.ToString(ci)),
+            New XElement("Opacity", Opacity.ToString(ci)), New XElement("ID_Sort", ID_Sort))
         oRoot.Save(FileName)
     End Sub
 

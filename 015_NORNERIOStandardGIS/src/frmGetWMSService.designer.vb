@@ -83,12 +83,12 @@ Partial Class frmGetWMSService
         Me.txtBasisURL.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBasisURL.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBasisURL.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBasisURL.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtBasisURL.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtBasisURL.ButtonImageUser = Nothing
         Me.txtBasisURL.ButtonTabStop = False
         Me.txtBasisURL.ButtonToolTip = "Layer abfragen..."
         Me.txtBasisURL.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBasisURL.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Unchecked
+        Me.txtBasisURL.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtBasisURL.ContextMenuInt = Nothing
         Me.txtBasisURL.DisplayMember = ""
         Me.txtBasisURL.DisplayText = ""
@@ -135,7 +135,7 @@ Partial Class frmGetWMSService
         Me.txtBasisURL.TextColor = System.Drawing.Color.Black
         Me.txtBasisURL.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBasisURL.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtBasisURL.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtBasisURL.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBasisURL.Value = ""
         Me.txtBasisURL.ValueMember = ""
         '
@@ -171,12 +171,12 @@ Partial Class frmGetWMSService
         Me.cboSRS.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboSRS.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboSRS.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboSRS.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.cboSRS.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboSRS.ButtonImageUser = Nothing
         Me.cboSRS.ButtonTabStop = False
         Me.cboSRS.ButtonToolTip = ""
         Me.cboSRS.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboSRS.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Unchecked
+        Me.cboSRS.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboSRS.ContextMenuInt = Nothing
         Me.cboSRS.DisplayMember = ""
         Me.cboSRS.DisplayText = ""
@@ -223,7 +223,7 @@ Partial Class frmGetWMSService
         Me.cboSRS.TextColor = System.Drawing.Color.Black
         Me.cboSRS.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboSRS.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.cboSRS.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.cboSRS.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboSRS.Value = ""
         Me.cboSRS.ValueMember = ""
         '
@@ -235,12 +235,12 @@ Partial Class frmGetWMSService
         Me.txtOpacity.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtOpacity.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtOpacity.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtOpacity.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtOpacity.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtOpacity.ButtonImageUser = Nothing
         Me.txtOpacity.ButtonTabStop = False
         Me.txtOpacity.ButtonToolTip = "Layer abfragen..."
         Me.txtOpacity.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtOpacity.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Unchecked
+        Me.txtOpacity.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtOpacity.ContextMenuInt = Nothing
         Me.txtOpacity.DisplayMember = ""
         Me.txtOpacity.DisplayText = ""
@@ -287,7 +287,7 @@ Partial Class frmGetWMSService
         Me.txtOpacity.TextColor = System.Drawing.Color.Black
         Me.txtOpacity.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtOpacity.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtOpacity.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtOpacity.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtOpacity.Value = ""
         Me.txtOpacity.ValueMember = ""
         '
@@ -299,12 +299,12 @@ Partial Class frmGetWMSService
         Me.cboLayerGroup.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboLayerGroup.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboLayerGroup.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboLayerGroup.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.cboLayerGroup.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboLayerGroup.ButtonImageUser = Nothing
         Me.cboLayerGroup.ButtonTabStop = False
         Me.cboLayerGroup.ButtonToolTip = ""
         Me.cboLayerGroup.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboLayerGroup.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Unchecked
+        Me.cboLayerGroup.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboLayerGroup.ContextMenuInt = Nothing
         Me.cboLayerGroup.DisplayMember = ""
         Me.cboLayerGroup.DisplayText = ""
@@ -351,7 +351,7 @@ Partial Class frmGetWMSService
         Me.cboLayerGroup.TextColor = System.Drawing.Color.Black
         Me.cboLayerGroup.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboLayerGroup.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.cboLayerGroup.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.cboLayerGroup.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboLayerGroup.Value = ""
         Me.cboLayerGroup.ValueMember = ""
         '
@@ -363,12 +363,12 @@ Partial Class frmGetWMSService
         Me.txtScaleHintMin.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtScaleHintMin.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtScaleHintMin.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtScaleHintMin.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtScaleHintMin.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtScaleHintMin.ButtonImageUser = Nothing
         Me.txtScaleHintMin.ButtonTabStop = False
         Me.txtScaleHintMin.ButtonToolTip = "Layer abfragen..."
         Me.txtScaleHintMin.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtScaleHintMin.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Unchecked
+        Me.txtScaleHintMin.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtScaleHintMin.ContextMenuInt = Nothing
         Me.txtScaleHintMin.DisplayMember = ""
         Me.txtScaleHintMin.DisplayText = ""
@@ -415,7 +415,7 @@ Partial Class frmGetWMSService
         Me.txtScaleHintMin.TextColor = System.Drawing.Color.Black
         Me.txtScaleHintMin.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtScaleHintMin.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtScaleHintMin.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtScaleHintMin.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtScaleHintMin.Value = ""
         Me.txtScaleHintMin.ValueMember = ""
         '
@@ -427,12 +427,12 @@ Partial Class frmGetWMSService
         Me.txtScaleHintMax.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtScaleHintMax.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtScaleHintMax.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtScaleHintMax.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtScaleHintMax.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtScaleHintMax.ButtonImageUser = Nothing
         Me.txtScaleHintMax.ButtonTabStop = False
         Me.txtScaleHintMax.ButtonToolTip = "Layer abfragen..."
         Me.txtScaleHintMax.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtScaleHintMax.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Unchecked
+        Me.txtScaleHintMax.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtScaleHintMax.ContextMenuInt = Nothing
         Me.txtScaleHintMax.DisplayMember = ""
         Me.txtScaleHintMax.DisplayText = ""
@@ -479,7 +479,7 @@ Partial Class frmGetWMSService
         Me.txtScaleHintMax.TextColor = System.Drawing.Color.Black
         Me.txtScaleHintMax.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtScaleHintMax.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtScaleHintMax.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtScaleHintMax.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtScaleHintMax.Value = ""
         Me.txtScaleHintMax.ValueMember = ""
         '
@@ -491,12 +491,12 @@ Partial Class frmGetWMSService
         Me.txtSort.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtSort.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtSort.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtSort.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtSort.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtSort.ButtonImageUser = Nothing
         Me.txtSort.ButtonTabStop = False
         Me.txtSort.ButtonToolTip = "Layer abfragen..."
         Me.txtSort.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtSort.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Unchecked
+        Me.txtSort.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtSort.ContextMenuInt = Nothing
         Me.txtSort.DisplayMember = ""
         Me.txtSort.DisplayText = ""
@@ -543,7 +543,7 @@ Partial Class frmGetWMSService
         Me.txtSort.TextColor = System.Drawing.Color.Black
         Me.txtSort.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtSort.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtSort.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtSort.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtSort.Value = ""
         Me.txtSort.ValueMember = ""
         '
@@ -555,12 +555,12 @@ Partial Class frmGetWMSService
         Me.cboStyle.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboStyle.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboStyle.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboStyle.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.cboStyle.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboStyle.ButtonImageUser = Nothing
         Me.cboStyle.ButtonTabStop = False
         Me.cboStyle.ButtonToolTip = ""
         Me.cboStyle.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboStyle.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Unchecked
+        Me.cboStyle.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboStyle.ContextMenuInt = Nothing
         Me.cboStyle.DisplayMember = ""
         Me.cboStyle.DisplayText = ""
@@ -607,7 +607,7 @@ Partial Class frmGetWMSService
         Me.cboStyle.TextColor = System.Drawing.Color.Black
         Me.cboStyle.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboStyle.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.cboStyle.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.cboStyle.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboStyle.Value = ""
         Me.cboStyle.ValueMember = ""
         '
@@ -619,12 +619,12 @@ Partial Class frmGetWMSService
         Me.cboLayerType.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboLayerType.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboLayerType.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboLayerType.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.cboLayerType.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboLayerType.ButtonImageUser = Nothing
         Me.cboLayerType.ButtonTabStop = False
         Me.cboLayerType.ButtonToolTip = ""
         Me.cboLayerType.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboLayerType.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Unchecked
+        Me.cboLayerType.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboLayerType.ContextMenuInt = Nothing
         Me.cboLayerType.DisplayMember = ""
         Me.cboLayerType.DisplayText = ""
@@ -671,7 +671,7 @@ Partial Class frmGetWMSService
         Me.cboLayerType.TextColor = System.Drawing.Color.Black
         Me.cboLayerType.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboLayerType.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.cboLayerType.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.cboLayerType.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboLayerType.Value = ""
         Me.cboLayerType.ValueMember = ""
         '
@@ -683,12 +683,12 @@ Partial Class frmGetWMSService
         Me.cboTransparent.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboTransparent.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboTransparent.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboTransparent.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.cboTransparent.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboTransparent.ButtonImageUser = Nothing
         Me.cboTransparent.ButtonTabStop = False
         Me.cboTransparent.ButtonToolTip = ""
         Me.cboTransparent.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboTransparent.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Unchecked
+        Me.cboTransparent.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboTransparent.ContextMenuInt = Nothing
         Me.cboTransparent.DisplayMember = ""
         Me.cboTransparent.DisplayText = ""
@@ -735,7 +735,7 @@ Partial Class frmGetWMSService
         Me.cboTransparent.TextColor = System.Drawing.Color.Black
         Me.cboTransparent.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboTransparent.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.cboTransparent.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.cboTransparent.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboTransparent.Value = ""
         Me.cboTransparent.ValueMember = ""
         '
@@ -747,12 +747,12 @@ Partial Class frmGetWMSService
         Me.txtBezeichnung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBezeichnung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBezeichnung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBezeichnung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtBezeichnung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtBezeichnung.ButtonImageUser = Nothing
         Me.txtBezeichnung.ButtonTabStop = False
         Me.txtBezeichnung.ButtonToolTip = "Layer abfragen..."
         Me.txtBezeichnung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBezeichnung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Unchecked
+        Me.txtBezeichnung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtBezeichnung.ContextMenuInt = Nothing
         Me.txtBezeichnung.DisplayMember = ""
         Me.txtBezeichnung.DisplayText = ""
@@ -799,13 +799,13 @@ Partial Class frmGetWMSService
         Me.txtBezeichnung.TextColor = System.Drawing.Color.Black
         Me.txtBezeichnung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBezeichnung.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtBezeichnung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtBezeichnung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBezeichnung.Value = ""
         Me.txtBezeichnung.ValueMember = ""
         '
         'cboBundesland
         '
-        Me.cboBundesland.Bundesland = NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.IsUnknownBundesland
+        Me.cboBundesland.Bundesland = CType(0, NORNERIO.Standard.BaseClasses.Enums.eBundeslaender)
         Me.cboBundesland.IncludeAWZ = False
         Me.cboBundesland.IncludeDL = True
         Me.cboBundesland.IncludeNoItem = False
@@ -827,12 +827,12 @@ Partial Class frmGetWMSService
         Me.cboLayer.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboLayer.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboLayer.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboLayer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.cboLayer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboLayer.ButtonImageUser = Nothing
         Me.cboLayer.ButtonTabStop = False
         Me.cboLayer.ButtonToolTip = ""
         Me.cboLayer.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboLayer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Unchecked
+        Me.cboLayer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboLayer.ContextMenuInt = Nothing
         Me.cboLayer.DisplayMember = ""
         Me.cboLayer.DisplayText = ""
@@ -879,7 +879,7 @@ Partial Class frmGetWMSService
         Me.cboLayer.TextColor = System.Drawing.Color.Black
         Me.cboLayer.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboLayer.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.cboLayer.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.cboLayer.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboLayer.Value = ""
         Me.cboLayer.ValueMember = ""
         '
@@ -891,12 +891,12 @@ Partial Class frmGetWMSService
         Me.txtCopyright.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtCopyright.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtCopyright.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtCopyright.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtCopyright.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtCopyright.ButtonImageUser = Nothing
         Me.txtCopyright.ButtonTabStop = False
         Me.txtCopyright.ButtonToolTip = ""
         Me.txtCopyright.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtCopyright.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Unchecked
+        Me.txtCopyright.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtCopyright.ContextMenuInt = Nothing
         Me.txtCopyright.DisplayMember = ""
         Me.txtCopyright.DisplayText = ""
@@ -943,7 +943,7 @@ Partial Class frmGetWMSService
         Me.txtCopyright.TextColor = System.Drawing.Color.Black
         Me.txtCopyright.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtCopyright.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtCopyright.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtCopyright.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtCopyright.Value = ""
         Me.txtCopyright.ValueMember = ""
         '

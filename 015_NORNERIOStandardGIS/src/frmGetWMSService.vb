@@ -186,7 +186,7 @@ Public Class frmGetWMSService
         txtCopyright.Value = ""
         txtOpacity.Value = ""
 
-        cboBundesland.Bundesland = eBundeslaender.IsUnknownBundesland
+        cboBundesland.Bundesland = CType(0, eBundeslaender)
 
         cboLayerType.Clear()
 

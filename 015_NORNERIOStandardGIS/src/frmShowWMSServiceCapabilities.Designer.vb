@@ -119,7 +119,7 @@ Partial Class frmShowWMSServiceCapabilities
 
     End Sub
 
-    Friend WithEvents FormFooter As Controls.FormFooter
+    Friend WithEvents FormFooter As NORNERIO.Standard.Controls.FormFooter
     Friend WithEvents PanelOutput As ComponentFactory.Krypton.Toolkit.KryptonPanel
     Public WithEvents WebBrowser As Windows.Forms.WebBrowser
     Public WithEvents KryptonHeader As ComponentFactory.Krypton.Toolkit.KryptonHeader

@@ -143,7 +143,7 @@ Partial Class frmShowWMSServiceImage
 
     End Sub
 
-    Friend WithEvents FormFooter As Controls.FormFooter
+    Friend WithEvents FormFooter As NORNERIO.Standard.Controls.FormFooter
     Friend WithEvents PanelOutput As ComponentFactory.Krypton.Toolkit.KryptonPanel
     Public WithEvents picImage As Windows.Forms.PictureBox
     Public WithEvents txtError As Windows.Forms.TextBox

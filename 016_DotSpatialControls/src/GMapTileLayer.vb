@@ -128,7 +128,7 @@ Imports DotSpatial.Data
         End Get
         Set(value As clsGMapFunctions.eStandardWebTileMaps)
             ' NoDefinition is ignored on set, so the current provider stays in place.
-            If value <> 0 Then
+            If value <> eStandardWebTileMaps.NoDefinition Then
                 MapProvider = GetMapProvider(value)
             End If
         End Set

@@ -1,7 +1,7 @@
 ''' <summary>
 ''' Die Klasse nimmt Enums auf, welche IMMER nur als globale Enums in Komponenten verwendet werden können.
 ''' </summary>
-Public Class Enums
+Partial Public Class Enums
 
     ''' <summary>
     ''' Gibt an, welches Land musterweise implementiert wurden.
@@ -99,6 +99,10 @@ Public Class Enums
     ''' Gibt die verschiedenen Landkarten wieder, die vorrätig sind.
     ''' </summary>
     Public Enum eBundeslandMaps
+        ''' <summary>
+        ''' Keine Bundeslandkarte als Hintergrund.
+        ''' </summary>
+        OhneBezug = 0
         ''' <summary>
         ''' Bundeslandkarte mit hellem Hintergrund und Städtenamen.
         ''' </summary>

@@ -42,9 +42,17 @@ Namespace BruTile.Wms
             If cap IsNot Nothing Then
                 Dim req = Child(cap, "Request")
                 If req IsNot Nothing Then
-                    For Each r In req.Elements()
-                        Capability.Request.Add(r.Name.LocalName)
-                    Next
+                    Dim gm = Child(req, "GetMap")
+                    If gm IsNot Nothing Then
+                        For Each c In gm.Elements()
+                            If c.Name.LocalName = "Format" Then Capability.Request.GetMap.Format.Add(c.Value.Trim())
+                            If c.Name.LocalName <> "DCPType" Then Continue For
+                            Dim href = c.Descendants().FirstOrDefault(Function(x) x.Name.LocalName = "Get")?.Elements().FirstOrDefault(Function(x) x.Name.LocalName = "OnlineResource")?.Attributes().FirstOrDefault(Function(a) a.Name.LocalName = "href")?.Value
+                            Dim d As New DCPType()
+                            d.Http.Get.OnlineResource.Href = If(href, "")
+                            Capability.Request.GetMap.DCPType.Add(d)
+                        Next
+                    End If
                 End If
                 Dim lay = Child(cap, "Layer")
                 If lay IsNot Nothing Then Capability.Layer = ReadLayer(lay)
@@ -95,7 +103,32 @@ Namespace BruTile.Wms
 
     Public Class Capability
         Public Property Layer As New Layer()
-        Public Property Request As New List(Of String)
+        Public Property Request As New Request()
+    End Class
+
+    Public Class Request
+        Public Property GetMap As New OperationType()
+    End Class
+
+    Public Class OperationType
+        Public Property Format As New List(Of String)
+        Public Property DCPType As New List(Of DCPType)
+    End Class
+
+    Public Class DCPType
+        Public Property Http As New Http()
+    End Class
+
+    Public Class Http
+        Public Property [Get] As New [Get]()
+    End Class
+
+    Public Class [Get]
+        Public Property OnlineResource As New OnlineResource()
+    End Class
+
+    Public Class OnlineResource
+        Public Property Href As String = ""
     End Class
 
     Public Class Layer

@@ -2,7 +2,7 @@
 Namespace DevExpress.LookAndFeel
 
     ''' <summary>A named skin; the program picks one of the shared instances.</summary>
-    Public NotInheritable Class SkinStyle
+    Partial Public NotInheritable Class SkinStyle
         Public Shared ReadOnly Office2010Blue As New SkinStyle("Office 2010 Blue")
         Public Shared ReadOnly Office2010Black As New SkinStyle("Office 2010 Black")
         Public Shared ReadOnly Office2010Silver As New SkinStyle("Office 2010 Silver")

@@ -3,7 +3,7 @@ Imports System.ComponentModel
 
 Namespace DevExpress.XtraBars
 
-    Public Class ItemClickEventArgs
+    Partial Public Class ItemClickEventArgs
         Inherits EventArgs
         Public Sub New(item As BarItem)
             Me.Item = item
@@ -101,7 +101,7 @@ Namespace DevExpress.XtraBars
         End Sub
 
         Public Property Manager As BarManager
-        Public ReadOnly Property ItemLinks As New List(Of BarItem)
+        Public ReadOnly Property ItemLinks As New PopupMenuItemLinks(Me)
 
         Public Function AddItem(item As BarItem) As BarItemLink
             ItemLinks.Add(item)

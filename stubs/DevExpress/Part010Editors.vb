@@ -701,7 +701,10 @@ Namespace DevExpress.XtraEditors
         Public Sub New()
             MyBase.New(New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDown}, New Repository.RepositoryItemComboBox)
             Properties.Buttons(0).Kind = DevExpress.XtraEditors.Controls.ButtonPredefines.Combo
-            AddHandler Combo.SelectedIndexChanged, Sub(o, e) RaiseEvent SelectedIndexChanged(Me, e)
+            AddHandler Combo.SelectedIndexChanged, Sub(o, e)
+                                                       RaiseEvent SelectedIndexChanged(Me, e)
+                                                       RaiseEvent SelectedValueChanged(Me, e)
+                                                   End Sub
             ' A refused QueryPopUp closes the list again as soon as it opens.
             AddHandler Combo.DropDown, Sub(o, e)
                                            If Not PopupAllowed() Then Combo.BeginInvoke(New Action(Sub() Combo.DroppedDown = False))
@@ -718,6 +721,7 @@ Namespace DevExpress.XtraEditors
             End Get
         End Property
         Public Event SelectedIndexChanged As EventHandler
+        Public Event SelectedValueChanged As EventHandler
         Public Property SelectedIndex As Integer
             Get
                 Return Combo.SelectedIndex

@@ -290,9 +290,9 @@ End Namespace
 
 Namespace DevExpress.XtraGrid
     ''' <summary>The grid; a DataGridView whose columns and rows its MainView describes.</summary>
-    Public Class GridControl
+    Partial Public Class GridControl
         Inherits DataGridView
-        Public Const InvalidRowHandle As Integer = Integer.MinValue + 1
+        Public Const InvalidRowHandle As Integer = Integer.MinValue
 
         Private _MainView As BaseView
         Public ReadOnly Property ViewCollection As New List(Of BaseView)
@@ -394,7 +394,7 @@ Namespace DevExpress.XtraGrid.Columns
     End Class
 
     ''' <summary>A column of the view; shown through one DataGridView column bound to FieldName.</summary>
-    Public Class GridColumn
+    Partial Public Class GridColumn
         Friend View As ColumnView
         Friend Dgv As DataGridViewColumn
         Private _FieldName As String = ""
@@ -789,7 +789,7 @@ Namespace DevExpress.XtraGrid.Views.Base
     Public MustInherit Class ColumnView
         Inherits BaseView
 
-        Public Const InvalidRowHandle As Integer = Integer.MinValue + 1
+        Public Const InvalidRowHandle As Integer = Integer.MinValue
         Private _Columns As GridColumnCollection
         Private _Updates As Integer
         Private _LastRow As Integer = InvalidRowHandle
@@ -1021,6 +1021,14 @@ Namespace DevExpress.XtraGrid.Views.Base
             If item Is Nothing Then Return Nothing
             Dim p = TypeDescriptor.GetProperties(item).Find(fieldName, True)
             Return p?.GetValue(item)
+        End Function
+
+        Public Function LocateByValue(fieldName As String, value As Object) As Integer
+            For r = 0 To RowCount - 1
+                Dim v = GetRowCellValue(r, fieldName)
+                If Object.Equals(v, value) OrElse (v IsNot Nothing AndAlso value IsNot Nothing AndAlso String.Equals(v.ToString(), value.ToString())) Then Return r
+            Next
+            Return InvalidRowHandle
         End Function
 
         Public Sub SetRowCellValue(rowHandle As Integer, column As GridColumn, value As Object)
@@ -1407,7 +1415,7 @@ Namespace DevExpress.XtraGrid.Views.Grid
     End Class
 
     ''' <summary>The grid view: GridView options handed on to the DataGridView of its GridControl.</summary>
-    Public Class GridView
+    Partial Public Class GridView
         Inherits ColumnView
 
         Public ReadOnly Property OptionsView As New GridOptionsView

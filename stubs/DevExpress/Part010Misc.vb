@@ -26,6 +26,7 @@ Namespace DevExpress.XtraEditors
         Public Property Tag As Object
         Public ReadOnly Property ChildNodes As BreadCrumbNodeCollection
         Public Property ParentNode As BreadCrumbNode
+        Friend IsRoot As Boolean
     End Class
 
     Partial Public Class BreadCrumbNodeCollection
@@ -79,22 +80,36 @@ Namespace DevExpress.XtraEditors
                 Return _SelectedNode
             End Get
             Set(value As BreadCrumbNode)
+                Dim alt = Path
                 _SelectedNode = value
                 Neuaufbau()
+                If Path <> alt Then RaiseEvent PathChanged(Me, New BreadCrumbPathChangedEventArgs(alt, Path))
             End Set
         End Property
 
-        ''' <summary>The path of the selected node: captions joined by the separator.</summary>
-        Public ReadOnly Property Path As String
+        ''' <summary>The path of the selected node: captions joined by the separator. Setting it selects the node chain whose values (or captions) match; an unknown path is validated and, if refused, raises PathRejected.</summary>
+        Public Property Path As String
             Get
                 Return String.Join(Properties.PathSeparator, Kette().Select(Function(n) n.Caption))
             End Get
+            Set(value As String)
+                If String.IsNullOrEmpty(value) Then
+                    SelectedNode = Nothing
+                    Return
+                End If
+                Dim n = Properties.FindNode(value)
+                If n IsNot Nothing Then
+                    SelectedNode = n
+                ElseIf Not Properties.RaiseValidatePath(Me, value) Then
+                    Properties.RaisePathRejected(Me, value)
+                End If
+            End Set
         End Property
 
         Private Function Kette() As List(Of BreadCrumbNode)
             Dim l As New List(Of BreadCrumbNode)
             Dim n = _SelectedNode
-            While n IsNot Nothing
+            While n IsNot Nothing AndAlso Not n.IsRoot
                 l.Insert(0, n)
                 n = n.ParentNode
             End While
@@ -104,7 +119,7 @@ Namespace DevExpress.XtraEditors
         Friend Sub Neuaufbau()
             ' A selected node that left the tree no longer shows.
             Dim k = Kette()
-            If k.Count > 0 AndAlso Not Properties.Nodes.Contains(k(0)) Then
+            If k.Count > 0 AndAlso (k(0).ParentNode Is Nothing OrElse Not k(0).ParentNode.IsRoot OrElse Not Properties.Nodes.Contains(k(0))) Then
                 _SelectedNode = Nothing
                 k.Clear()
             End If
@@ -117,6 +132,11 @@ Namespace DevExpress.XtraEditors
                 Dim lnk As New LinkLabel With {.Text = node.Caption, .AutoSize = True, .Font = f, .Tag = node, .Margin = New Padding(2, 3, 2, 0)}
                 AddHandler lnk.LinkClicked, Sub() Klick(node)
                 Controls.Add(lnk)
+                If Properties.AllowNodeDropDown Then
+                    Dim pfeil As New LinkLabel With {.Text = "▾", .AutoSize = True, .Font = f, .Margin = New Padding(0, 3, 2, 0)}
+                    AddHandler pfeil.LinkClicked, Sub() ZeigeKinder(node, pfeil)
+                    Controls.Add(pfeil)
+                End If
             Next
             Height = f.Height + 10
             ResumeLayout()
@@ -140,7 +160,7 @@ Namespace DevExpress.XtraEditors.Repository
     Partial Public Class RepositoryItemBreadCrumbEdit
         Inherits RepositoryItem
 
-        Private ReadOnly _Root As New BreadCrumbNode
+        Private ReadOnly _Root As New BreadCrumbNode With {.IsRoot = True}
         Public ReadOnly Property Nodes As BreadCrumbNodeCollection
             Get
                 Return _Root.ChildNodes
@@ -219,6 +239,72 @@ End Namespace
 
 Namespace DevExpress.XtraEditors
 
+    ''' <summary>One side of a SplitContainerControl: hands everything on to the WinForms splitter panel.</summary>
+    Public Class SplitGroupPanel
+        Implements ISupportInitialize
+        Private ReadOnly _Panel As SplitterPanel
+        Public Sub New(panel As SplitterPanel)
+            _Panel = panel
+        End Sub
+        Public ReadOnly Property Controls As Control.ControlCollection
+            Get
+                Return _Panel.Controls
+            End Get
+        End Property
+        Public Property Text As String
+            Get
+                Return _Panel.Text
+            End Get
+            Set(value As String)
+                _Panel.Text = value
+            End Set
+        End Property
+        Public Property Padding As Padding
+            Get
+                Return _Panel.Padding
+            End Get
+            Set(value As Padding)
+                _Panel.Padding = value
+            End Set
+        End Property
+        Public Property MinSize As Integer
+        Public ReadOnly Property Width As Integer
+            Get
+                Return _Panel.Width
+            End Get
+        End Property
+        Public ReadOnly Property Height As Integer
+            Get
+                Return _Panel.Height
+            End Get
+        End Property
+        Public Sub SuspendLayout()
+            _Panel.SuspendLayout()
+        End Sub
+        Public Sub ResumeLayout()
+            _Panel.ResumeLayout()
+        End Sub
+        Public Sub ResumeLayout(performLayout As Boolean)
+            _Panel.ResumeLayout(performLayout)
+        End Sub
+        Public Sub PerformLayout()
+            _Panel.PerformLayout()
+        End Sub
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
+        Public Shared Widening Operator CType(p As SplitGroupPanel) As SplitterPanel
+            Return p._Panel
+        End Operator
+    End Class
+
+    Public Enum SplitFixedPanel
+        None
+        Panel1
+        Panel2
+    End Enum
+
     Public Enum SplitCollapsePanel
         None
         Panel1
@@ -248,8 +334,30 @@ Namespace DevExpress.XtraEditors
             StandardSplitterWidth = SplitterWidth
         End Sub
 
+        Private _Panel1, _Panel2 As SplitGroupPanel
+        Public Shadows ReadOnly Property Panel1 As SplitGroupPanel
+            Get
+                If _Panel1 Is Nothing Then _Panel1 = New SplitGroupPanel(MyBase.Panel1)
+                Return _Panel1
+            End Get
+        End Property
+        Public Shadows ReadOnly Property Panel2 As SplitGroupPanel
+            Get
+                If _Panel2 Is Nothing Then _Panel2 = New SplitGroupPanel(MyBase.Panel2)
+                Return _Panel2
+            End Get
+        End Property
+
         Public ReadOnly Property LookAndFeel As New DevExpress.LookAndFeel.UserLookAndFeel
         Public Event SplitterPositionChanged As EventHandler
+        Public Shadows Property FixedPanel As SplitFixedPanel
+            Get
+                Return CType(CInt(MyBase.FixedPanel), SplitFixedPanel)
+            End Get
+            Set(value As SplitFixedPanel)
+                MyBase.FixedPanel = CType(CInt(value), FixedPanel)
+            End Set
+        End Property
         Public Overridable Property ShowSplitGlyph As DevExpress.Utils.DefaultBoolean = DevExpress.Utils.DefaultBoolean.Default
 
         Public Shadows ReadOnly Property DeviceDpi As Integer

@@ -258,3 +258,76 @@ Namespace DevExpress.XtraEditors
     End Class
 
 End Namespace
+
+Namespace DevExpress.XtraEditors.Controls
+
+    ''' <summary>An entry of an ImageListBoxControl: its value is the shown text, ImageIndex its picture in the list's ImageList.</summary>
+    Public Class ImageListBoxItem
+        Public Sub New()
+        End Sub
+        Public Sub New(value As Object, imageIndex As Integer)
+            Me.Value = value
+            Me.ImageIndex = imageIndex
+        End Sub
+        Public Property Value As Object
+        Public Property ImageIndex As Integer = -1
+        Public Overrides Function ToString() As String
+            Return If(Value Is Nothing, "", Value.ToString())
+        End Function
+    End Class
+
+End Namespace
+
+Namespace DevExpress.XtraEditors
+
+    ''' <summary>List box whose items show the picture of their ImageIndex before the text.</summary>
+    Public Class ImageListBoxControl
+        Inherits ListBoxControl
+        Implements System.ComponentModel.ISupportInitialize
+
+        Public Property ImageList As Object
+
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
+
+        Protected Overrides Sub OnDrawItem(e As DrawItemEventArgs)
+            If e.Index < 0 OrElse e.Index >= Items.Count Then Return
+            e.DrawBackground()
+            Dim textBounds As Rectangle = e.Bounds
+            Dim item = TryCast(Items(e.Index), Controls.ImageListBoxItem)
+            Dim images = TryCast(ImageList, ImageList)
+            If item IsNot Nothing AndAlso images IsNot Nothing AndAlso item.ImageIndex >= 0 AndAlso item.ImageIndex < images.Images.Count Then
+                e.Graphics.DrawImage(images.Images(item.ImageIndex), e.Bounds.Left + 2, e.Bounds.Top + (e.Bounds.Height - images.ImageSize.Height) \ 2, images.ImageSize.Width, images.ImageSize.Height)
+                textBounds = New Rectangle(e.Bounds.Left + images.ImageSize.Width + 6, e.Bounds.Top, e.Bounds.Width - images.ImageSize.Width - 6, e.Bounds.Height)
+            End If
+            TextRenderer.DrawText(e.Graphics, GetItemText(e.Index), e.Font, textBounds, e.ForeColor, TextFormatFlags.Left Or TextFormatFlags.VerticalCenter)
+            e.DrawFocusRectangle()
+        End Sub
+    End Class
+
+End Namespace
+
+Namespace DevExpress.XtraGrid.Columns
+
+    Partial Public Class GridColumn
+        ''' <summary>Widest the column may be made; 0 means no limit.</summary>
+        Public Property MaxWidth As Integer
+    End Class
+
+End Namespace
+
+Namespace DevExpress.XtraEditors
+
+    ''' <summary>A progress bar that runs without a position (WinForms marquee style).</summary>
+    Public Class MarqueeProgressBarControl
+        Inherits ProgressBarControl
+
+        Public Sub New()
+            Properties.Bar.Style = ProgressBarStyle.Marquee
+        End Sub
+    End Class
+
+End Namespace

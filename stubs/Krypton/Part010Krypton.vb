@@ -24,6 +24,7 @@ Namespace ComponentFactory.Krypton.Toolkit
         GridListCustom3 = 30
         GridHeaderLights = 31
         InputControlFormList = 32
+        FormClient = 33
     End Enum
 
     Public Enum PaletteState
@@ -135,6 +136,7 @@ Namespace ComponentFactory.Krypton.Toolkit
         List
         Sheet
         Custom1
+        Custom2
         Mixed
     End Enum
 

@@ -191,3 +191,53 @@ Namespace ComponentFactory.Krypton.Toolkit
     End Class
 
 End Namespace
+
+Namespace ComponentFactory.Krypton.Toolkit
+
+    Partial Public Class KryptonSplitterPanel
+        Public ReadOnly Property Height As Integer
+            Get
+                Return _Panel.Height
+            End Get
+        End Property
+    End Class
+
+End Namespace
+
+Namespace ComponentFactory.Krypton.Toolkit
+
+    Partial Public Class KryptonSplitContainer
+        ''' <summary>A distance that does not fit the current size (e.g. one restored from the registry) is moved into the allowed range.</summary>
+        Public Shadows Property SplitterDistance As Integer
+            Get
+                Return MyBase.SplitterDistance
+            End Get
+            Set(value As Integer)
+                Dim size As Integer = If(Orientation = Orientation.Vertical, Width, Height)
+                Dim max As Integer = size - Panel2MinSize - SplitterWidth
+                If max < Panel1MinSize Then Return
+                MyBase.SplitterDistance = Math.Max(Panel1MinSize, Math.Min(value, max))
+            End Set
+        End Property
+    End Class
+
+End Namespace
+
+Namespace ComponentFactory.Krypton.Toolkit
+
+    Partial Public Class KryptonDataGridView
+        ''' <summary>Mono generates no column for picture (Byte()) data; such columns are added here at their place.</summary>
+        Protected Overrides Sub OnDataSourceChanged(e As EventArgs)
+            MyBase.OnDataSourceChanged(e)
+            Dim table As DataTable = TryCast(DataSource, DataTable)
+            If table Is Nothing AndAlso TypeOf DataSource Is DataView Then table = CType(DataSource, DataView).Table
+            If table Is Nothing OrElse Not AutoGenerateColumns Then Return
+            For Each col As DataColumn In table.Columns
+                If (col.DataType Is GetType(Byte()) OrElse GetType(Image).IsAssignableFrom(col.DataType)) AndAlso Not Columns.Contains(col.ColumnName) Then
+                    Columns.Insert(Math.Min(col.Ordinal, Columns.Count), New DataGridViewImageColumn With {.Name = col.ColumnName, .DataPropertyName = col.ColumnName, .HeaderText = col.Caption})
+                End If
+            Next
+        End Sub
+    End Class
+
+End Namespace

@@ -43,7 +43,7 @@ Namespace Syncfusion.Grouping
     End Enum
 
     ''' <summary>A data row of the table, read by field name.</summary>
-    Public Class Record
+    Partial Public Class Record
         Friend ReadOnly Item As Object
         Friend ReadOnly Owner As GridGroupingControl
         Friend Sub New(owner As GridGroupingControl, item As Object)
@@ -247,7 +247,7 @@ Namespace Syncfusion.Grouping
     End Class
 
     ''' <summary>Record filters; the grid applies their AND to the bound view.</summary>
-    Public Class RecordFilterDescriptorCollection
+    Partial Public Class RecordFilterDescriptorCollection
         Inherits System.Collections.ObjectModel.Collection(Of RecordFilterDescriptor)
         Public Event Changed As EventHandler
         Public Overloads Sub Add(name As String, op As FilterCompareOperator, value As Object)
@@ -364,6 +364,9 @@ Namespace Syncfusion.Windows.Forms.Grid
         Enabled
         Disabled
         [Shared]
+        VariableSize
+        Normal
+        DetectIfShared
     End Enum
 
     Public Class GridRangeInfo
@@ -637,7 +640,7 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
         Public Property AllowNew As Boolean = True
     End Class
 
-    Public Class GridTableOptionsStyleInfo
+    Partial Public Class GridTableOptionsStyleInfo
         Public Property RecordRowHeight As Integer = 22
         Public Property SelectionTextColor As Color = SystemColors.HighlightText
         Public Property SelectionBackColor As Color = SystemColors.Highlight

@@ -116,3 +116,12 @@ Namespace Syncfusion.Windows.Forms.PdfViewer
     End Class
 
 End Namespace
+
+Namespace Syncfusion.Windows.Forms.Grid.Grouping
+
+    Partial Public Class GridGroupingControl
+        Public Property ShowCurrentCellBorderBehavior As Syncfusion.Windows.Forms.Grid.GridShowCurrentCellBorder
+        Public Property UseRightToLeftCompatibleTextBox As Boolean
+    End Class
+
+End Namespace

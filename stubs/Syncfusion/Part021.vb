@@ -1122,7 +1122,7 @@ Namespace Syncfusion.Pdf.Grid
         Public Property Width As Single = 0
     End Class
 
-    Public Class PdfGridRowCollection
+    Partial Public Class PdfGridRowCollection
         Inherits List(Of PdfGridRow)
         Private ReadOnly _Grid As PdfGrid
 

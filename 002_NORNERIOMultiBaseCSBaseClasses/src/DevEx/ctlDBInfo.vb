@@ -56,7 +56,7 @@ Public Class ctlDBInfo
 
     Public Overrides ReadOnly Property Symbol As RessourcenFiles.eIcons32
         Get
-            Return RessourcenFiles.eIcons32.DataBase32
+            Return RessourcenFiles.eIcons32.Database
         End Get
     End Property
 

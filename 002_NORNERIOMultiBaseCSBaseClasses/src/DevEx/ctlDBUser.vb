@@ -27,7 +27,7 @@ Public Class ctlDBUser
 
     Public Overrides ReadOnly Property Symbol As eIcons32
         Get
-            Return eIcons32._3015_WartungModule
+            Return eIcons32.Data_Scroll
         End Get
     End Property
 
@@ -123,16 +123,16 @@ Public Class ctlDBUser
             _cmdExclusive.Visible = True
             _cmdAddMessage.Visible = Application.Messages_IsAvailable
 
-            _cmdRefresh.ImageOptions.Image = Application.NetObjects.RessourcenFiles.GetImage(eIcons16._7027_Aktualisieren)
-            _cmdAddMessage.ImageOptions.Image = Application.NetObjects.RessourcenFiles.GetImage(eIcons16._7283_NeueNachricht_Add)
+            _cmdRefresh.ImageOptions.Image = Application.NetObjects.RessourcenFiles.GetImage(eIcons16.Refresh)
+            _cmdAddMessage.ImageOptions.Image = Application.NetObjects.RessourcenFiles.GetImage(eIcons16.Mail_Information)
 
             ' The button reflects the current lock state: with a holder it offers release, without
             ' one it offers a request.
             If BenutzerExklusivGesperrt.Trim <> "" Then
-                _cmdExclusive.ImageOptions.Image = Application.NetObjects.RessourcenFiles.GetImage(eIcons16._7128_Exklusize_DB_schreibzugriff_aufheben_Database)
+                _cmdExclusive.ImageOptions.Image = Application.NetObjects.RessourcenFiles.GetImage(eIcons16.Lock_Open)
                 _cmdExclusive.Caption = "Exklusiven Datenbankzugriff aufheben"
             Else
-                _cmdExclusive.ImageOptions.Image = Application.NetObjects.RessourcenFiles.GetImage(eIcons16._7127_Exklusize_DB_schreibzugriff_anfordern_Database)
+                _cmdExclusive.ImageOptions.Image = Application.NetObjects.RessourcenFiles.GetImage(eIcons16.Lock)
                 _cmdExclusive.Caption = "Exklusiven Datenbankzugriff anfordern"
             End If
             LayoutMain.Refresh()

@@ -20,7 +20,7 @@ Public Class ctlUserAccount
 
     Public Overrides ReadOnly Property Symbol As eIcons32
         Get
-            Symbol = eIcons32.User32
+            Symbol = eIcons32.User
         End Get
     End Property
 

@@ -25,6 +25,7 @@ Public Class Eingabe
         Points
         Eye
         User
+        Datenbank
     End Enum
 
     ''' <summary>

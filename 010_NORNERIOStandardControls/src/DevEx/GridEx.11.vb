@@ -479,6 +479,7 @@ Namespace DevEx
             Simple = 1
             DropDown = 2
             Extended = 3
+            WennSichtbar = 4
         End Enum
 
         ''' <summary>

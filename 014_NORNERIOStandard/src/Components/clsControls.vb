@@ -9,7 +9,7 @@ Namespace Components
 '''   Klasse zum Erstellen von Steuerelementen wie Button, etc.
 ''' </summary>
 ''' <remarks></remarks>
-Public Class clsControls
+Partial Public Class clsControls
 
   ''' <summary>
   ''' Erstellt ein ToolStripButton-Control

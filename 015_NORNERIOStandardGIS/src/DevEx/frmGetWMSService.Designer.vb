@@ -167,7 +167,7 @@ Partial Class frmGetWMSService
     Me.cboLayer.Location = New System.Drawing.Point(120, 29)
     Me.cboLayer.Name = "cboLayer"
     Me.cboLayer.IsButtonVisible = False
-    Me.cboLayer.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Auswahlfeld
+    Me.cboLayer.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
     Me.cboLayer.Size = New System.Drawing.Size(407, 20)
     Me.cboLayer.TabIndex = 1
     Me.cboLayer.Value = ""
@@ -193,7 +193,7 @@ Partial Class frmGetWMSService
     Me.cboSRS.Location = New System.Drawing.Point(120, 83)
     Me.cboSRS.Name = "cboSRS"
     Me.cboSRS.IsButtonVisible = False
-    Me.cboSRS.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Auswahlfeld
+    Me.cboSRS.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
     Me.cboSRS.Size = New System.Drawing.Size(407, 20)
     Me.cboSRS.TabIndex = 3
     Me.cboSRS.Value = ""
@@ -207,7 +207,7 @@ Partial Class frmGetWMSService
     Me.cboLayerType.Location = New System.Drawing.Point(120, 110)
     Me.cboLayerType.Name = "cboLayerType"
     Me.cboLayerType.IsButtonVisible = False
-    Me.cboLayerType.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Auswahlfeld
+    Me.cboLayerType.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
     Me.cboLayerType.Size = New System.Drawing.Size(407, 20)
     Me.cboLayerType.TabIndex = 4
     Me.cboLayerType.Value = ""
@@ -221,7 +221,7 @@ Partial Class frmGetWMSService
     Me.cboLayerGroup.Location = New System.Drawing.Point(120, 137)
     Me.cboLayerGroup.Name = "cboLayerGroup"
     Me.cboLayerGroup.IsButtonVisible = False
-    Me.cboLayerGroup.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Auswahlfeld
+    Me.cboLayerGroup.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
     Me.cboLayerGroup.Size = New System.Drawing.Size(407, 20)
     Me.cboLayerGroup.TabIndex = 5
     Me.cboLayerGroup.Value = ""
@@ -235,7 +235,7 @@ Partial Class frmGetWMSService
     Me.cboTransparent.Location = New System.Drawing.Point(120, 164)
     Me.cboTransparent.Name = "cboTransparent"
     Me.cboTransparent.IsButtonVisible = False
-    Me.cboTransparent.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Auswahlfeld
+    Me.cboTransparent.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
     Me.cboTransparent.Size = New System.Drawing.Size(407, 20)
     Me.cboTransparent.TabIndex = 6
     Me.cboTransparent.Value = ""
@@ -249,7 +249,7 @@ Partial Class frmGetWMSService
     Me.cboStyle.Location = New System.Drawing.Point(120, 191)
     Me.cboStyle.Name = "cboStyle"
     Me.cboStyle.IsButtonVisible = False
-    Me.cboStyle.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Auswahlfeld
+    Me.cboStyle.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
     Me.cboStyle.Size = New System.Drawing.Size(407, 20)
     Me.cboStyle.TabIndex = 7
     Me.cboStyle.Value = ""

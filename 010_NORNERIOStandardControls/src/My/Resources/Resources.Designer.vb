@@ -67,9 +67,10 @@ Namespace My.Resources
             End Get
         End Property
 
-        Friend ReadOnly Property config() As Global.System.Drawing.Bitmap
+        '''<summary>The SQL editor configuration (XML) of FilterBar and FilterBarEx.</summary>
+        Friend ReadOnly Property config() As String
             Get
-                Return GetBitmap("config")
+                Return ResourceManager.GetString("config", resourceCulture)
             End Get
         End Property
 

@@ -436,28 +436,28 @@ Public Class frmEditUser
             Call myDialog.ShowDialog(Me)
 
             If .DialogResult = Windows.Forms.DialogResult.OK Then
-                myResult = .GetSelectedUsers(frmUserManagement.eUserType.Users)
+                myResult = .SelectedUsers(frmUserManagement.eUserType.Users)
                 If myResult.Count > 0 Then
                     txtAnmeldename.Text = myResult.Item(1).ToString
                     mWinGroup = False
                     Exit Sub
                 End If
 
-                myResult = .GetSelectedUsers(frmUserManagement.eUserType.Groups)
+                myResult = .SelectedUsers(frmUserManagement.eUserType.Groups)
                 If myResult.Count > 0 Then
                     txtAnmeldename.Text = myResult.Item(1).ToString
                     mWinGroup = True
                     Exit Sub
                 End If
 
-                myResult = .GetSelectedUsers(frmUserManagement.eUserType.DomainUsers)
+                myResult = .SelectedUsers(frmUserManagement.eUserType.DomainUsers)
                 If myResult.Count > 0 Then
                     txtAnmeldename.Text = myResult.Item(1).ToString
                     mWinGroup = False
                     Exit Sub
                 End If
 
-                myResult = .GetSelectedUsers(frmUserManagement.eUserType.DomainGroups)
+                myResult = .SelectedUsers(frmUserManagement.eUserType.DomainGroups)
                 If myResult.Count > 0 Then
                     txtAnmeldename.Text = myResult.Item(1).ToString
                     mWinGroup = True

@@ -48,7 +48,7 @@ Public Class frmListSearch
     Private _FilterFieldCaption As String = "Filter"
     Private _LastContextMenuValue As String = ""
     Private _ListItemSize As eListItemSize = eListItemSize.Small
-    Private _ListItemFont As eListItemFont = eListItemFont.TimesNewRoman
+    Private _ListItemFont As eListItemFont = eListItemFont.MicrosoftSansSerif
     Private _IsUseGridLines As Boolean = False
     Private _IsUseAlternatingRowColor As Boolean = False
 
@@ -423,27 +423,27 @@ Public Class frmListSearch
             Select Case Me.ListItemSize
                 Case eListItemSize.Small
                     Select Case Me.ListItemFont
-                        Case eListItemFont.Arial
+                        Case eListItemFont.SegoeUI
                             Return New Font("Segoe UI", 8)
-                        Case eListItemFont.TimesNewRoman
+                        Case eListItemFont.MicrosoftSansSerif
                             Return New Font("Microsoft Sans Serif", 8.25)
                         Case Else
                             Return New Font("Calibri", 9)
                     End Select
-                Case eListItemSize.Normal
+                Case eListItemSize.Medium
                     Select Case Me.ListItemFont
-                        Case eListItemFont.Arial
+                        Case eListItemFont.SegoeUI
                             Return New Font("Segoe UI", 10)
-                        Case eListItemFont.TimesNewRoman
+                        Case eListItemFont.MicrosoftSansSerif
                             Return New Font("Microsoft Sans Serif", 10.5)
                         Case Else
                             Return New Font("Calibri", 11)
                     End Select
                 Case Else
                     Select Case Me.ListItemFont
-                        Case eListItemFont.Arial
+                        Case eListItemFont.SegoeUI
                             Return New Font("Segoe UI", 13)
-                        Case eListItemFont.TimesNewRoman
+                        Case eListItemFont.MicrosoftSansSerif
                             Return New Font("Microsoft Sans Serif", 13)
                         Case Else
                             Return New Font("Calibri", 13)
@@ -530,29 +530,29 @@ Public Class frmListSearch
         Select Case Me.ListItemSize
             Case eListItemSize.Small
                 Select Case Me.ListItemFont
-                    Case eListItemFont.Arial
+                    Case eListItemFont.SegoeUI
                         Me.DataGridView.RowHeight = 20
-                    Case eListItemFont.TimesNewRoman
+                    Case eListItemFont.MicrosoftSansSerif
                         Me.DataGridView.RowHeight = 20
-                    Case eListItemFont.Normal
+                    Case eListItemFont.Calibri
                         Me.DataGridView.RowHeight = 20
                 End Select
-            Case eListItemSize.Normal
+            Case eListItemSize.Medium
                 Select Case Me.ListItemFont
-                    Case eListItemFont.Arial
+                    Case eListItemFont.SegoeUI
                         Me.DataGridView.RowHeight = 23
-                    Case eListItemFont.TimesNewRoman
+                    Case eListItemFont.MicrosoftSansSerif
                         Me.DataGridView.RowHeight = 23
-                    Case eListItemFont.Normal
+                    Case eListItemFont.Calibri
                         Me.DataGridView.RowHeight = 23
                 End Select
             Case eListItemSize.Large
                 Select Case Me.ListItemFont
-                    Case eListItemFont.Arial
+                    Case eListItemFont.SegoeUI
                         Me.DataGridView.RowHeight = 27
-                    Case eListItemFont.TimesNewRoman
+                    Case eListItemFont.MicrosoftSansSerif
                         Me.DataGridView.RowHeight = 27
-                    Case eListItemFont.Normal
+                    Case eListItemFont.Calibri
                         Me.DataGridView.RowHeight = 27
                 End Select
 
@@ -1057,7 +1057,7 @@ Public Class frmListSearch
         AddHandler lcg.CustomButtonClick, AddressOf Root_CustomButtonClick
 
         'Status der Form wiederherstellen
-        Dim objCtrl As New NORNERIO.Standard.Controls.clsControls
+        Dim objCtrl As New NORNERIO.Standard.Components.clsControls
         ' Uses the same cAppTitle and cRegistryName as SaveFormStatus in FormClosing, so size and
         ' position are read from where they were saved.
         objCtrl.RestoreFormStatus(Me, cAppTitle, cRegistryName, 800, 500, -1, -1, FormStartPosition.CenterScreen, FormWindowState.Normal)
@@ -1240,7 +1240,7 @@ Public Class frmListSearch
     ''' </summary>
     Private Sub frmListSearch_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         'Status der Form speichern
-        Dim objCtrl As New NORNERIO.Standard.Controls.clsControls
+        Dim objCtrl As New NORNERIO.Standard.Components.clsControls
         objCtrl.SaveFormStatus(Me, cAppTitle, cRegistryName)
     End Sub
 

@@ -28,8 +28,8 @@ Public Class frmShowLogs
 #End Region
 
 #Region "    --------------------- Properties ------------------------- "
-    Public Property ListItemFont As GridEx.eListItemFont = GridEx.eListItemFont.Normal
-    Public Property ListItemSize As GridEx.eListItemSize = GridEx.eListItemSize.Normal
+    Public Property ListItemFont As GridEx.eListItemFont = GridEx.eListItemFont.MicrosoftSansSerif
+    Public Property ListItemSize As GridEx.eListItemSize = GridEx.eListItemSize.Medium
     Public Property IsShowGridLines As Boolean = True
     Public Property IsShowGrid2Farbig As Boolean = True
     Public Property DatasetLogs As DataSet = Nothing
@@ -217,7 +217,7 @@ Public Class frmShowLogs
 
         If DatasetLogs IsNot Nothing Then
             With DataGrid_Logs
-                .BreiteAusfuellen = GridEx.eBreiteAusfuellen.Automatisch
+                .BreiteAusfuellen = GridEx.eBreiteAusfuellen.Immer
                 .AllowUserEditColumnPositions = False
                 .AllowUserResizeColumns = True
                 .AllowUserResizeRows = False
@@ -249,7 +249,7 @@ Public Class frmShowLogs
         DetailbereichAnzeigen(False)
         If DatasetDetails IsNot Nothing Then
             With DataGrid_Details
-                .BreiteAusfuellen = GridEx.eBreiteAusfuellen.Automatisch
+                .BreiteAusfuellen = GridEx.eBreiteAusfuellen.Immer
                 .AllowUserEditColumnPositions = False
                 .AllowUserResizeColumns = True
                 .AllowUserResizeRows = False

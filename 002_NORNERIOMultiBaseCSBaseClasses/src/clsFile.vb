@@ -1,0 +1,33 @@
+Imports NORNERIO.Standard.Components
+
+''' <summary>
+''' One row of tblFiles, loaded by its GUID. The file itself lies under the picture path as
+''' GUID_File plus FileExtension (FileNameIntern); FileName is the name it was added under.
+''' </summary>
+Public Class clsFile
+    Private _App As clsApplication
+
+    Public ReadOnly Property GUID_File As String = ""
+    Public ReadOnly Property FileName As String = ""
+    Public ReadOnly Property FileExtension As String = ""
+    Public ReadOnly Property FileSize As Integer = 0
+
+    Public ReadOnly Property FileNameIntern As String
+        Get
+            Return _GUID_File & _FileExtension
+        End Get
+    End Property
+
+    Public Sub New(ByVal Application As clsApplication, ByVal GUID_File As String)
+        _App = Application
+        If clsGlobalFunctions.GUID_Empty(GUID_File) Then Return
+        Dim ds As DataSet = _App.Database.GetDataset("SELECT GUID_File, FileName, FileExtension, FileSize FROM tblFiles WHERE GUID_File=" & clsGlobalFunctions.FormatGUID(GUID_File, _App.Database.OLEDBConnection, ",", True))
+        If ds.Tables(0).Rows.Count = 0 Then Return
+        With ds.Tables(0).Rows(0)
+            _GUID_File = clsGlobalFunctions.NZ(.Item("GUID_File"), "").ToString
+            _FileName = clsGlobalFunctions.NZ(.Item("FileName"), "").ToString
+            _FileExtension = clsGlobalFunctions.NZ(.Item("FileExtension"), "").ToString
+            _FileSize = CInt(clsGlobalFunctions.NZ(.Item("FileSize"), 0))
+        End With
+    End Sub
+End Class
