@@ -25,10 +25,10 @@ Partial Public Class clsApplication
 #Region "Commen functions"
     '''<summary>WebTileMap für Strassen, Verwaltungsgrenzen, etc.</summary>
     <Browsable(False), EditorBrowsable(EditorBrowsableState.Never)>
-    Public Property WebTileMapsContextMenus As List(Of clsWebTileMapContextMenu)
+    Public Property WebTileMapsContextMenus As New List(Of clsWebTileMapContextMenu)
     '''<summary>WebTileMap für Mobilfunk,WLAN,etc.</summary>
     <Browsable(False), EditorBrowsable(EditorBrowsableState.Never)>
-    Public Property WebTileOverlayContextMenus As List(Of clsWebTileMapContextMenu)
+    Public Property WebTileOverlayContextMenus As New List(Of clsWebTileMapContextMenu)
 
     ''' <summary>X_als WGS84</summary>
     Public Property Copy_xWGS84 As Double

@@ -353,7 +353,8 @@ Public Class clsApplication_Version
 			' The cache is keyed on the resolved file paths, compared case-insensitively and
 			' trimmed. Editing a file's content while its path stays the same is not picked up;
 			' call ResetIniFileData first to force a reload.
-			If _IniFile_Loaded.Trim.ToLower = INIFile.Trim.ToLower AndAlso _IniFile_Admin_Loaded.Trim.ToLower = INIFile_Admin.Trim.ToLower Then
+			' Nothing is loaded yet while ConnectionStrings is Nothing, also when no INI file exists ("").
+			If _IniFileData_Loaded.ConnectionStrings IsNot Nothing AndAlso _IniFile_Loaded.Trim.ToLower = INIFile.Trim.ToLower AndAlso _IniFile_Admin_Loaded.Trim.ToLower = INIFile_Admin.Trim.ToLower Then
 				Return _IniFileData_Loaded
 			Else
 				Dim oData As New udtIniData

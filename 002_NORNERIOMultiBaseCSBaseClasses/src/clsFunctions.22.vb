@@ -6,7 +6,7 @@ Imports NORNERIO.Standard.Components
 Imports NORNERIO.Standard.Components.clsGlobalFunctions
 Partial Public Class clsFunctions
 
-    Private ReadOnly Property Access As clsAccess
+    Private ReadOnly Property Access As New clsAccess
 
     ''' <summary>
     ''' Builds only the FROM and WHERE part; each caller prepends its own SELECT list. Returns
