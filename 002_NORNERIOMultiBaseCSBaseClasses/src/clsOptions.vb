@@ -139,6 +139,7 @@ Public Class clsOptions
  Public Property IsLogExportMapping As Boolean = False
  Public Property IsOpenDataBaseWithWriteProtection As Boolean = False
  Public Property IsCheckUpdate As Boolean = True
+ Public Property IsShowVersionInTitle As Boolean
  Public Property IsInfoBackupDataBase As Boolean = True
  Public Property IsReportErrors As Boolean = True
  Public Property Bundesland As Standard.BaseClasses.Enums.eBundeslaender = Standard.BaseClasses.Enums.eBundeslaender.Niedersachsen

@@ -50,13 +50,13 @@ Public Class frmMain
         Try
             Dim clsReg As New NORNERIO.Standard.BaseClasses.clsRegistry
             ' An absent value falls back to "False", which leaves the box unchecked.
-            chkNoAutoCheckUpdate.Checked = clsReg.GetSetting(clsRegistry.eRegistryType.HKLM, cRegPath, "NoAutoCheckUpdate", CStr(False))
-            chkNoBrowserConnection.Checked = clsReg.GetSetting(clsRegistry.eRegistryType.HKLM, cRegPath, "NoBrowserConnection", CStr(False))
-            chkNoDataBaseConnectionDialog.Checked = clsReg.GetSetting(clsRegistry.eRegistryType.HKLM, cRegPath, "NoDataBaseConnectionDialog", CStr(False))
-            chkNoShowServerName.Checked = clsReg.GetSetting(clsRegistry.eRegistryType.HKLM, cRegPath, "NoShowServerName", CStr(False))
-            chkNoShowUserList.Checked = clsReg.GetSetting(clsRegistry.eRegistryType.HKLM, cRegPath, "NoShowUserList", CStr(False))
-            chkNoSplashScreen.Checked = clsReg.GetSetting(clsRegistry.eRegistryType.HKLM, cRegPath, "NoSplashScreen", CStr(False))
-            chkNoLastDataBaseList.Checked = clsReg.GetSetting(clsRegistry.eRegistryType.HKLM, cRegPath, "NoLastDataBaseList", CStr(False))
+            chkNoAutoCheckUpdate.Checked = clsReg.GetSetting(clsRegistry.eRegistryType.HKEY_LOCAL_MACHINE, cRegPath, "NoAutoCheckUpdate", CStr(False))
+            chkNoBrowserConnection.Checked = clsReg.GetSetting(clsRegistry.eRegistryType.HKEY_LOCAL_MACHINE, cRegPath, "NoBrowserConnection", CStr(False))
+            chkNoDataBaseConnectionDialog.Checked = clsReg.GetSetting(clsRegistry.eRegistryType.HKEY_LOCAL_MACHINE, cRegPath, "NoDataBaseConnectionDialog", CStr(False))
+            chkNoShowServerName.Checked = clsReg.GetSetting(clsRegistry.eRegistryType.HKEY_LOCAL_MACHINE, cRegPath, "NoShowServerName", CStr(False))
+            chkNoShowUserList.Checked = clsReg.GetSetting(clsRegistry.eRegistryType.HKEY_LOCAL_MACHINE, cRegPath, "NoShowUserList", CStr(False))
+            chkNoSplashScreen.Checked = clsReg.GetSetting(clsRegistry.eRegistryType.HKEY_LOCAL_MACHINE, cRegPath, "NoSplashScreen", CStr(False))
+            chkNoLastDataBaseList.Checked = clsReg.GetSetting(clsRegistry.eRegistryType.HKEY_LOCAL_MACHINE, cRegPath, "NoLastDataBaseList", CStr(False))
         Catch ex As System.Security.SecurityException
             MessageBox.Show("Sie verfügen nicht über die erforderlichen Berechtigungen, um die gewünschten Einstellungen lesen zu können.", "MultiBaseCS", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Catch ex As System.SystemException
@@ -71,13 +71,13 @@ Public Class frmMain
             Dim clsReg As New clsRegistry
             ' Each value is written on its own. If a write fails partway, the earlier values stay
             ' written and the later ones keep their old state.
-            clsReg.SaveSetting(clsRegistry.eRegistryType.HKLM, cRegPath, "NoAutoCheckUpdate", chkNoAutoCheckUpdate.Checked)
-            clsReg.SaveSetting(clsRegistry.eRegistryType.HKLM, cRegPath, "NoBrowserConnection", chkNoBrowserConnection.Checked)
-            clsReg.SaveSetting(clsRegistry.eRegistryType.HKLM, cRegPath, "NoDataBaseConnectionDialog", chkNoDataBaseConnectionDialog.Checked)
-            clsReg.SaveSetting(clsRegistry.eRegistryType.HKLM, cRegPath, "NoShowServerName", chkNoShowServerName.Checked)
-            clsReg.SaveSetting(clsRegistry.eRegistryType.HKLM, cRegPath, "NoShowUserList", chkNoShowUserList.Checked)
-            clsReg.SaveSetting(clsRegistry.eRegistryType.HKLM, cRegPath, "NoSplashScreen", chkNoSplashScreen.Checked)
-            clsReg.SaveSetting(clsRegistry.eRegistryType.HKLM, cRegPath, "NoLastDataBaseList", chkNoLastDataBaseList.Checked)
+            clsReg.SaveSetting(clsRegistry.eRegistryType.HKEY_LOCAL_MACHINE, cRegPath, "NoAutoCheckUpdate", chkNoAutoCheckUpdate.Checked)
+            clsReg.SaveSetting(clsRegistry.eRegistryType.HKEY_LOCAL_MACHINE, cRegPath, "NoBrowserConnection", chkNoBrowserConnection.Checked)
+            clsReg.SaveSetting(clsRegistry.eRegistryType.HKEY_LOCAL_MACHINE, cRegPath, "NoDataBaseConnectionDialog", chkNoDataBaseConnectionDialog.Checked)
+            clsReg.SaveSetting(clsRegistry.eRegistryType.HKEY_LOCAL_MACHINE, cRegPath, "NoShowServerName", chkNoShowServerName.Checked)
+            clsReg.SaveSetting(clsRegistry.eRegistryType.HKEY_LOCAL_MACHINE, cRegPath, "NoShowUserList", chkNoShowUserList.Checked)
+            clsReg.SaveSetting(clsRegistry.eRegistryType.HKEY_LOCAL_MACHINE, cRegPath, "NoSplashScreen", chkNoSplashScreen.Checked)
+            clsReg.SaveSetting(clsRegistry.eRegistryType.HKEY_LOCAL_MACHINE, cRegPath, "NoLastDataBaseList", chkNoLastDataBaseList.Checked)
         Catch ex As System.Security.SecurityException
             MessageBox.Show("Sie verfügen nicht über die erforderlichen Berechtigungen, um die Einstellungen speichern zu können.", "MultiBaseCS", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Catch ex As System.IO.IOException
@@ -103,7 +103,7 @@ Public Class frmMain
     End Sub
 
     Private Sub FormFooter_HelpButtonClick() Handles FormFooter.HelpButtonClick
-        _App.System.ShowHelp(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eHelpContext.AdminConfig_frmMain, "")
+        _App.System.ShowHelp(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eHelpContext.Installation_Konfiguration_AdminKonfiguration, "")
     End Sub
 #End Region
 
@@ -189,7 +189,7 @@ Public Class frmMain
             ' The cursor is reset first so the dialog is not shown with a busy cursor.
             Me.UseWaitCursor = False
             Me.Cursor = Cursors.Default
-            clsGlobalFunctions.ShowTaskDialog(Me, "MultiBaseCS", exc.Message, TaskDialogIcon.Warning, sCause, TaskDialogCommonButtons.Ok, sStack, 270, "Falls Sie den Fehler nicht selber eingrenzen können, geben Sie bitte diese Informationen an den Anwender-Support weiter.", TaskDialogIcon.Information)
+            NORNERIO.Standard.Components.clsGlobalFunctions.ShowTaskDialog(Me, "MultiBaseCS", exc.Message, TaskDialogIcon.Warning, sCause, TaskDialogCommonButtons.Ok, sStack, 270, "Falls Sie den Fehler nicht selber eingrenzen können, geben Sie bitte diese Informationen an den Anwender-Support weiter.", TaskDialogIcon.Information)
             _App?.AddErrorLog(exc.Message, sClassName, sMethodName, bsCause.ToString, bsStack.ToString, sDebugInfo, 0, False)
         Catch ex As Exception
         End Try
