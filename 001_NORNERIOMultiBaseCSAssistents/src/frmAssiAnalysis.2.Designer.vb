@@ -426,12 +426,12 @@ Partial Class frmAssiAnalysis
         Me.cboRasterIntersectsMode.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboRasterIntersectsMode.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboRasterIntersectsMode.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboRasterIntersectsMode.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.KeinButton
+        Me.cboRasterIntersectsMode.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboRasterIntersectsMode.ButtonImageUser = Nothing
         Me.cboRasterIntersectsMode.ButtonTabStop = False
         Me.cboRasterIntersectsMode.ButtonToolTip = ""
         Me.cboRasterIntersectsMode.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboRasterIntersectsMode.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.NoCheckListitem
+        Me.cboRasterIntersectsMode.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboRasterIntersectsMode.ContextMenuInt = Nothing
         Me.cboRasterIntersectsMode.DisplayMember = ""
         Me.cboRasterIntersectsMode.DisplayText = ""
@@ -478,7 +478,7 @@ Partial Class frmAssiAnalysis
         Me.cboRasterIntersectsMode.TextColor = System.Drawing.Color.Black
         Me.cboRasterIntersectsMode.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboRasterIntersectsMode.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboRasterIntersectsMode.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.cboRasterIntersectsMode.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboRasterIntersectsMode.Value = ""
         Me.cboRasterIntersectsMode.ValueMember = ""
         '
@@ -492,12 +492,12 @@ Partial Class frmAssiAnalysis
         Me.txtStartZeitraum4.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtStartZeitraum4.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtStartZeitraum4.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtStartZeitraum4.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.KeinButton
+        Me.txtStartZeitraum4.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtStartZeitraum4.ButtonImageUser = Nothing
         Me.txtStartZeitraum4.ButtonTabStop = False
         Me.txtStartZeitraum4.ButtonToolTip = ""
         Me.txtStartZeitraum4.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtStartZeitraum4.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.NoCheckListitem
+        Me.txtStartZeitraum4.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtStartZeitraum4.ContextMenuInt = Nothing
         Me.txtStartZeitraum4.DisplayMember = ""
         Me.txtStartZeitraum4.DisplayText = ""
@@ -544,7 +544,7 @@ Partial Class frmAssiAnalysis
         Me.txtStartZeitraum4.TextColor = System.Drawing.Color.Black
         Me.txtStartZeitraum4.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtStartZeitraum4.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtStartZeitraum4.Type = NORNERIO.Standard.Controls.Eingabe.eType.Zahl
+        Me.txtStartZeitraum4.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtStartZeitraum4.Value = ""
         Me.txtStartZeitraum4.ValueMember = ""
         '
@@ -566,12 +566,12 @@ Partial Class frmAssiAnalysis
         Me.cboArtenTyp.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboArtenTyp.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboArtenTyp.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboArtenTyp.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.KeinButton
+        Me.cboArtenTyp.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboArtenTyp.ButtonImageUser = Nothing
         Me.cboArtenTyp.ButtonTabStop = False
         Me.cboArtenTyp.ButtonToolTip = ""
         Me.cboArtenTyp.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboArtenTyp.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.NoCheckListitem
+        Me.cboArtenTyp.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboArtenTyp.ContextMenuInt = Nothing
         Me.cboArtenTyp.DisplayMember = ""
         Me.cboArtenTyp.DisplayText = ""
@@ -618,7 +618,7 @@ Partial Class frmAssiAnalysis
         Me.cboArtenTyp.TextColor = System.Drawing.Color.Black
         Me.cboArtenTyp.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboArtenTyp.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboArtenTyp.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.cboArtenTyp.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboArtenTyp.Value = ""
         Me.cboArtenTyp.ValueMember = ""
         '
@@ -632,12 +632,12 @@ Partial Class frmAssiAnalysis
         Me.txtStartZeitraum3.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtStartZeitraum3.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtStartZeitraum3.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtStartZeitraum3.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.KeinButton
+        Me.txtStartZeitraum3.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtStartZeitraum3.ButtonImageUser = Nothing
         Me.txtStartZeitraum3.ButtonTabStop = False
         Me.txtStartZeitraum3.ButtonToolTip = ""
         Me.txtStartZeitraum3.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtStartZeitraum3.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.NoCheckListitem
+        Me.txtStartZeitraum3.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtStartZeitraum3.ContextMenuInt = Nothing
         Me.txtStartZeitraum3.DisplayMember = ""
         Me.txtStartZeitraum3.DisplayText = ""
@@ -684,7 +684,7 @@ Partial Class frmAssiAnalysis
         Me.txtStartZeitraum3.TextColor = System.Drawing.Color.Black
         Me.txtStartZeitraum3.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtStartZeitraum3.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtStartZeitraum3.Type = NORNERIO.Standard.Controls.Eingabe.eType.Zahl
+        Me.txtStartZeitraum3.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtStartZeitraum3.Value = ""
         Me.txtStartZeitraum3.ValueMember = ""
         '
@@ -698,12 +698,12 @@ Partial Class frmAssiAnalysis
         Me.txtStartZeitraum2.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtStartZeitraum2.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtStartZeitraum2.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtStartZeitraum2.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.KeinButton
+        Me.txtStartZeitraum2.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtStartZeitraum2.ButtonImageUser = Nothing
         Me.txtStartZeitraum2.ButtonTabStop = False
         Me.txtStartZeitraum2.ButtonToolTip = ""
         Me.txtStartZeitraum2.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtStartZeitraum2.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.NoCheckListitem
+        Me.txtStartZeitraum2.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtStartZeitraum2.ContextMenuInt = Nothing
         Me.txtStartZeitraum2.DisplayMember = ""
         Me.txtStartZeitraum2.DisplayText = ""
@@ -750,7 +750,7 @@ Partial Class frmAssiAnalysis
         Me.txtStartZeitraum2.TextColor = System.Drawing.Color.Black
         Me.txtStartZeitraum2.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtStartZeitraum2.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtStartZeitraum2.Type = NORNERIO.Standard.Controls.Eingabe.eType.Zahl
+        Me.txtStartZeitraum2.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtStartZeitraum2.Value = ""
         Me.txtStartZeitraum2.ValueMember = ""
         '
@@ -764,12 +764,12 @@ Partial Class frmAssiAnalysis
         Me.txtStartZeitraum1.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtStartZeitraum1.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtStartZeitraum1.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtStartZeitraum1.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.KeinButton
+        Me.txtStartZeitraum1.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtStartZeitraum1.ButtonImageUser = Nothing
         Me.txtStartZeitraum1.ButtonTabStop = False
         Me.txtStartZeitraum1.ButtonToolTip = ""
         Me.txtStartZeitraum1.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtStartZeitraum1.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.NoCheckListitem
+        Me.txtStartZeitraum1.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtStartZeitraum1.ContextMenuInt = Nothing
         Me.txtStartZeitraum1.DisplayMember = ""
         Me.txtStartZeitraum1.DisplayText = ""
@@ -816,7 +816,7 @@ Partial Class frmAssiAnalysis
         Me.txtStartZeitraum1.TextColor = System.Drawing.Color.Black
         Me.txtStartZeitraum1.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtStartZeitraum1.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtStartZeitraum1.Type = NORNERIO.Standard.Controls.Eingabe.eType.Zahl
+        Me.txtStartZeitraum1.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtStartZeitraum1.Value = ""
         Me.txtStartZeitraum1.ValueMember = ""
         '
@@ -1149,12 +1149,12 @@ Partial Class frmAssiAnalysis
         Me.cboRasterGenauigkeit_Raster.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboRasterGenauigkeit_Raster.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboRasterGenauigkeit_Raster.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboRasterGenauigkeit_Raster.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.KeinButton
+        Me.cboRasterGenauigkeit_Raster.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboRasterGenauigkeit_Raster.ButtonImageUser = Nothing
         Me.cboRasterGenauigkeit_Raster.ButtonTabStop = False
         Me.cboRasterGenauigkeit_Raster.ButtonToolTip = ""
         Me.cboRasterGenauigkeit_Raster.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboRasterGenauigkeit_Raster.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.NoCheckListitem
+        Me.cboRasterGenauigkeit_Raster.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboRasterGenauigkeit_Raster.ContextMenuInt = Nothing
         Me.cboRasterGenauigkeit_Raster.DisplayMember = ""
         Me.cboRasterGenauigkeit_Raster.DisplayText = ""
@@ -1201,7 +1201,7 @@ Partial Class frmAssiAnalysis
         Me.cboRasterGenauigkeit_Raster.TextColor = System.Drawing.Color.Black
         Me.cboRasterGenauigkeit_Raster.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboRasterGenauigkeit_Raster.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboRasterGenauigkeit_Raster.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.cboRasterGenauigkeit_Raster.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboRasterGenauigkeit_Raster.Value = ""
         Me.cboRasterGenauigkeit_Raster.ValueMember = ""
         '
@@ -1215,12 +1215,12 @@ Partial Class frmAssiAnalysis
         Me.cboRaster_Raster.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboRaster_Raster.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboRaster_Raster.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboRaster_Raster.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.KeinButton
+        Me.cboRaster_Raster.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboRaster_Raster.ButtonImageUser = Nothing
         Me.cboRaster_Raster.ButtonTabStop = False
         Me.cboRaster_Raster.ButtonToolTip = ""
         Me.cboRaster_Raster.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboRaster_Raster.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.NoCheckListitem
+        Me.cboRaster_Raster.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboRaster_Raster.ContextMenuInt = Nothing
         Me.cboRaster_Raster.DisplayMember = ""
         Me.cboRaster_Raster.DisplayText = ""
@@ -1267,7 +1267,7 @@ Partial Class frmAssiAnalysis
         Me.cboRaster_Raster.TextColor = System.Drawing.Color.Black
         Me.cboRaster_Raster.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboRaster_Raster.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboRaster_Raster.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.cboRaster_Raster.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboRaster_Raster.Value = ""
         Me.cboRaster_Raster.ValueMember = ""
         '
@@ -1348,12 +1348,12 @@ Partial Class frmAssiAnalysis
         Me.txtStepHeight.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtStepHeight.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtStepHeight.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtStepHeight.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.KeinButton
+        Me.txtStepHeight.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtStepHeight.ButtonImageUser = Nothing
         Me.txtStepHeight.ButtonTabStop = False
         Me.txtStepHeight.ButtonToolTip = ""
         Me.txtStepHeight.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtStepHeight.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.NoCheckListitem
+        Me.txtStepHeight.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtStepHeight.ContextMenuInt = Nothing
         Me.txtStepHeight.DisplayMember = ""
         Me.txtStepHeight.DisplayText = ""
@@ -1400,7 +1400,7 @@ Partial Class frmAssiAnalysis
         Me.txtStepHeight.TextColor = System.Drawing.Color.Black
         Me.txtStepHeight.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtStepHeight.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtStepHeight.Type = NORNERIO.Standard.Controls.Eingabe.eType.Zahl
+        Me.txtStepHeight.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtStepHeight.Value = ""
         Me.txtStepHeight.ValueMember = ""
         '
@@ -1414,12 +1414,12 @@ Partial Class frmAssiAnalysis
         Me.txtMaxHeight.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtMaxHeight.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtMaxHeight.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtMaxHeight.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.KeinButton
+        Me.txtMaxHeight.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtMaxHeight.ButtonImageUser = Nothing
         Me.txtMaxHeight.ButtonTabStop = False
         Me.txtMaxHeight.ButtonToolTip = ""
         Me.txtMaxHeight.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtMaxHeight.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.NoCheckListitem
+        Me.txtMaxHeight.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtMaxHeight.ContextMenuInt = Nothing
         Me.txtMaxHeight.DisplayMember = ""
         Me.txtMaxHeight.DisplayText = ""
@@ -1466,7 +1466,7 @@ Partial Class frmAssiAnalysis
         Me.txtMaxHeight.TextColor = System.Drawing.Color.Black
         Me.txtMaxHeight.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtMaxHeight.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtMaxHeight.Type = NORNERIO.Standard.Controls.Eingabe.eType.Zahl
+        Me.txtMaxHeight.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtMaxHeight.Value = ""
         Me.txtMaxHeight.ValueMember = ""
         '
@@ -1480,12 +1480,12 @@ Partial Class frmAssiAnalysis
         Me.txtMinHeight.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtMinHeight.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtMinHeight.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtMinHeight.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.KeinButton
+        Me.txtMinHeight.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtMinHeight.ButtonImageUser = Nothing
         Me.txtMinHeight.ButtonTabStop = False
         Me.txtMinHeight.ButtonToolTip = ""
         Me.txtMinHeight.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtMinHeight.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.NoCheckListitem
+        Me.txtMinHeight.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtMinHeight.ContextMenuInt = Nothing
         Me.txtMinHeight.DisplayMember = ""
         Me.txtMinHeight.DisplayText = ""
@@ -1532,7 +1532,7 @@ Partial Class frmAssiAnalysis
         Me.txtMinHeight.TextColor = System.Drawing.Color.Black
         Me.txtMinHeight.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtMinHeight.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtMinHeight.Type = NORNERIO.Standard.Controls.Eingabe.eType.Zahl
+        Me.txtMinHeight.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtMinHeight.Value = ""
         Me.txtMinHeight.ValueMember = ""
         '
@@ -1586,12 +1586,12 @@ Partial Class frmAssiAnalysis
         Me.txtShapeField.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtShapeField.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtShapeField.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtShapeField.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.KeinButton
+        Me.txtShapeField.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtShapeField.ButtonImageUser = Nothing
         Me.txtShapeField.ButtonTabStop = False
         Me.txtShapeField.ButtonToolTip = ""
         Me.txtShapeField.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtShapeField.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.NoCheckListitem
+        Me.txtShapeField.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtShapeField.ContextMenuInt = Nothing
         Me.txtShapeField.DisplayMember = ""
         Me.txtShapeField.DisplayText = ""
@@ -1638,7 +1638,7 @@ Partial Class frmAssiAnalysis
         Me.txtShapeField.TextColor = System.Drawing.Color.Black
         Me.txtShapeField.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtShapeField.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtShapeField.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.txtShapeField.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.txtShapeField.Value = ""
         Me.txtShapeField.ValueMember = ""
         '
@@ -1678,12 +1678,12 @@ Partial Class frmAssiAnalysis
         Me.txtShapeFile.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtShapeFile.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtShapeFile.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtShapeFile.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.KeinButton
+        Me.txtShapeFile.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtShapeFile.ButtonImageUser = Nothing
         Me.txtShapeFile.ButtonTabStop = False
         Me.txtShapeFile.ButtonToolTip = ""
         Me.txtShapeFile.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtShapeFile.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.NoCheckListitem
+        Me.txtShapeFile.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtShapeFile.ContextMenuInt = Nothing
         Me.txtShapeFile.DisplayMember = ""
         Me.txtShapeFile.DisplayText = ""
@@ -1730,7 +1730,7 @@ Partial Class frmAssiAnalysis
         Me.txtShapeFile.TextColor = System.Drawing.Color.Black
         Me.txtShapeFile.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtShapeFile.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtShapeFile.Type = NORNERIO.Standard.Controls.Eingabe.eType.Zahl
+        Me.txtShapeFile.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtShapeFile.Value = ""
         Me.txtShapeFile.ValueMember = ""
         '

@@ -96,7 +96,7 @@ Partial Public Class frmAssiAnalysis
             If optDataBase.Checked Then
                 Return BaseClasses.clsEnums.eDataSourceMode.DataBase
             Else
-                Return BaseClasses.clsEnums.eDataSourceMode.Filter
+                Return BaseClasses.clsEnums.eDataSourceMode.ActiveFilter
             End If
         End Get
     End Property

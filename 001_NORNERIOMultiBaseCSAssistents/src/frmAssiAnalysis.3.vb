@@ -145,45 +145,45 @@ Partial Public Class frmAssiAnalysis
         If _App Is Nothing Then Exit Sub
         Select Case _AnalysisType
             Case eAnalysisType.Ameise
-                _App.System.ShowHelp(eHelpContext.AnalysenAssistent_AKXAnalysen_Allgemein, "")
+                _App.System.ShowHelp(eHelpContext.Auswertung_Allgemein, "")
             Case eAnalysisType.Sag
-                _App.System.ShowHelp(eHelpContext.AnalysenAssistent_AKXAnalysen_Allgemein, "")
+                _App.System.ShowHelp(eHelpContext.Auswertung_Allgemein, "")
             Case eAnalysisType.Klos
-                _App.System.ShowHelp(eHelpContext.AnalysenAssistent_AKXAnalysen_Allgemein, "")
+                _App.System.ShowHelp(eHelpContext.Auswertung_Allgemein, "")
             Case eAnalysisType.Key
-                _App.System.ShowHelp(eHelpContext.AnalysenAssistent_AKXAnalysen_Allgemein, "")
+                _App.System.ShowHelp(eHelpContext.Auswertung_Allgemein, "")
             Case eAnalysisType.Kez
-                _App.System.ShowHelp(eHelpContext.AnalysenAssistent_AKXAnalysen_Allgemein, "")
+                _App.System.ShowHelp(eHelpContext.Auswertung_Allgemein, "")
             Case eAnalysisType.Energy
-                _App.System.ShowHelp(eHelpContext.AnalysenAssistent_AKXAnalysen_Allgemein, "")
+                _App.System.ShowHelp(eHelpContext.Auswertung_Allgemein, "")
             Case eAnalysisType.Streifen
-                _App.System.ShowHelp(eHelpContext.AnalysenAssistent_AKXAnalysen_Allgemein, "")
+                _App.System.ShowHelp(eHelpContext.Auswertung_Allgemein, "")
             Case eAnalysisType.Inv
-                _App.System.ShowHelp(eHelpContext.AnalysenAssistent_AKXAnalysen_Allgemein, "")
+                _App.System.ShowHelp(eHelpContext.Auswertung_Allgemein, "")
             Case eAnalysisType.PrioAB
-                _App.System.ShowHelp(eHelpContext.AnalysenAssistent_AKXAnalysen_Allgemein, "")
+                _App.System.ShowHelp(eHelpContext.Auswertung_Allgemein, "")
             Case eAnalysisType.PrioPF
-                _App.System.ShowHelp(eHelpContext.AnalysenAssistent_AKXAnalysen_Allgemein, "")
+                _App.System.ShowHelp(eHelpContext.Auswertung_Allgemein, "")
             Case eAnalysisType.PrioSP
-                _App.System.ShowHelp(eHelpContext.AnalysenAssistent_AKXAnalysen_Allgemein, "")
+                _App.System.ShowHelp(eHelpContext.Auswertung_Allgemein, "")
             Case eAnalysisType.Quartiertyp
-                _App.System.ShowHelp(eHelpContext.AnalysenAssistent_AKXAnalysen_Allgemein, "")
+                _App.System.ShowHelp(eHelpContext.Auswertung_Allgemein, "")
             Case eAnalysisType.Gefährdung
-                _App.System.ShowHelp(eHelpContext.AnalysenAssistent_AKXAnalysen_Allgemein, "")
+                _App.System.ShowHelp(eHelpContext.Auswertung_Allgemein, "")
             Case eAnalysisType.Rodung
-                _App.System.ShowHelp(eHelpContext.AnalysenAssistent_AKXAnalysen_Allgemein, "")
+                _App.System.ShowHelp(eHelpContext.Auswertung_Allgemein, "")
             Case eAnalysisType.NBKLock
-                _App.System.ShowHelp(eHelpContext.AnalysenAssistent_AKXAnalysen_Allgemein, "")
+                _App.System.ShowHelp(eHelpContext.Auswertung_Allgemein, "")
             Case eAnalysisType.Key2Kez
-                _App.System.ShowHelp(eHelpContext.AnalysenAssistent_AKXAnalysen_Allgemein, "")
+                _App.System.ShowHelp(eHelpContext.Auswertung_Allgemein, "")
             Case eAnalysisType.RL
-                _App.System.ShowHelp(eHelpContext.AnalysenAssistent_AKXAnalysen_Allgemein, "")
+                _App.System.ShowHelp(eHelpContext.Auswertung_Allgemein, "")
             Case eAnalysisType.Habitatuebersicht
-                _App.System.ShowHelp(eHelpContext.AnalysenAssistent_AKXAnalysen_Allgemein, "")
+                _App.System.ShowHelp(eHelpContext.Auswertung_Allgemein, "")
             Case eAnalysisType.Artenliste
-                _App.System.ShowHelp(eHelpContext.AnalysenAssistent_AKXAnalysen_Allgemein, "")
+                _App.System.ShowHelp(eHelpContext.Auswertung_Allgemein, "")
             Case Else
-                _App.System.ShowHelp(eHelpContext.AnalysenAssistent_AKXAnalysen_Allgemein, "")
+                _App.System.ShowHelp(eHelpContext.Auswertung_Allgemein, "")
         End Select
     End Sub
 
@@ -282,7 +282,7 @@ Partial Public Class frmAssiAnalysis
                 Return False
             End If
 
-            _ShapeFile = clsFunctions.OpenShapeFile(ShapeFile.Trim)
+            _ShapeFile = NORNERIO.Standard.GIS.clsFunctions.OpenShapeFile(ShapeFile.Trim)
             If _ShapeFile Is Nothing Then
                 If ShowMsg Then
                     _App.System.MainWindow.ShowTaskDialog(cApplicationName, "Die gewählte Shape-Datei kann nicht geöffnet werden.", TaskDialogIcon.Warning, "Bitte prüfen Sie, ob die Datei nicht bereits verwendet wird.", TaskDialogCommonButtons.Ok, "", 250, "", TaskDialogIcon.Information)
@@ -323,7 +323,7 @@ Partial Public Class frmAssiAnalysis
                 ' to ETRS89 UTM33N zE-N.
                 Dim RechtsWert As Double = (_ShapeFile.Extent.MaxX + _ShapeFile.Extent.MinX) / 2
                 If RechtsWert < 180 Then
-                    cboEPSGShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.WGS84
+                    cboEPSGShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84
                 ElseIf RechtsWert < 3000000 Then
                     cboEPSGShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.GaussKrugerZone2
                 ElseIf RechtsWert < 4000000 Then
@@ -339,7 +339,7 @@ Partial Public Class frmAssiAnalysis
 
             _ShapeFilePath = ShapeFile.Trim
             txtShapeFile.Value = _ShapeFilePath
-            txtShapeField.Type = Eingabe.eType.Listauswahl_Text
+            txtShapeField.Type = Eingabe.eType.DropDownList
             txtShapeField.IsReadOnly = False
             txtShapeField.Clear()
             txtShapeField.AddItem("- keine Auswahl -", "- keine Auswahl -", "", Nothing)

@@ -131,7 +131,7 @@ Partial Class frmAssiAnalysis
 
         With txtShapeField
             .IsReadOnly = True
-            .Type = Standard.Controls.Eingabe.eType.Text
+            .Type = Standard.Controls.Eingabe.eType.Textbox
             .Value = "- keine Auswahl -"
         End With
 

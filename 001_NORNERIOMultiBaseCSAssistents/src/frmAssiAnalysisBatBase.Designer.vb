@@ -309,12 +309,12 @@ Partial Class frmAssiAnalysisBatBase
         Me.cboAuswertungType.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboAuswertungType.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboAuswertungType.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboAuswertungType.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.cboAuswertungType.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboAuswertungType.ButtonImageUser = Nothing
         Me.cboAuswertungType.ButtonTabStop = False
         Me.cboAuswertungType.ButtonToolTip = ""
         Me.cboAuswertungType.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboAuswertungType.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.OneOrMoreChecked
+        Me.cboAuswertungType.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboAuswertungType.ContextMenuInt = Nothing
         Me.cboAuswertungType.DisplayMember = ""
         Me.cboAuswertungType.DisplayText = ""
@@ -362,7 +362,7 @@ Partial Class frmAssiAnalysisBatBase
         Me.cboAuswertungType.TextColor = System.Drawing.Color.Black
         Me.cboAuswertungType.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboAuswertungType.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboAuswertungType.Type = NORNERIO.Standard.Controls.Eingabe.eType.ListItem
+        Me.cboAuswertungType.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboAuswertungType.Value = ""
         Me.cboAuswertungType.ValueMember = ""
         '
@@ -535,12 +535,12 @@ Partial Class frmAssiAnalysisBatBase
         Me.txtWinterEnde.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtWinterEnde.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtWinterEnde.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtWinterEnde.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtWinterEnde.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtWinterEnde.ButtonImageUser = Nothing
         Me.txtWinterEnde.ButtonTabStop = False
         Me.txtWinterEnde.ButtonToolTip = ""
         Me.txtWinterEnde.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtWinterEnde.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.OneOrMoreChecked
+        Me.txtWinterEnde.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtWinterEnde.ContextMenuInt = Nothing
         Me.txtWinterEnde.DisplayMember = ""
         Me.txtWinterEnde.DisplayText = ""
@@ -587,7 +587,7 @@ Partial Class frmAssiAnalysisBatBase
         Me.txtWinterEnde.TextColor = System.Drawing.Color.Black
         Me.txtWinterEnde.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtWinterEnde.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtWinterEnde.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtWinterEnde.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtWinterEnde.Value = ""
         Me.txtWinterEnde.ValueMember = ""
         '
@@ -599,12 +599,12 @@ Partial Class frmAssiAnalysisBatBase
         Me.txtWinterStart.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtWinterStart.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtWinterStart.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtWinterStart.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtWinterStart.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtWinterStart.ButtonImageUser = Nothing
         Me.txtWinterStart.ButtonTabStop = False
         Me.txtWinterStart.ButtonToolTip = ""
         Me.txtWinterStart.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtWinterStart.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.OneOrMoreChecked
+        Me.txtWinterStart.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtWinterStart.ContextMenuInt = Nothing
         Me.txtWinterStart.DisplayMember = ""
         Me.txtWinterStart.DisplayText = ""
@@ -651,7 +651,7 @@ Partial Class frmAssiAnalysisBatBase
         Me.txtWinterStart.TextColor = System.Drawing.Color.Black
         Me.txtWinterStart.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtWinterStart.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtWinterStart.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtWinterStart.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtWinterStart.Value = ""
         Me.txtWinterStart.ValueMember = ""
         '
@@ -663,12 +663,12 @@ Partial Class frmAssiAnalysisBatBase
         Me.cboZeitraumModus.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboZeitraumModus.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboZeitraumModus.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboZeitraumModus.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.cboZeitraumModus.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboZeitraumModus.ButtonImageUser = Nothing
         Me.cboZeitraumModus.ButtonTabStop = False
         Me.cboZeitraumModus.ButtonToolTip = ""
         Me.cboZeitraumModus.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboZeitraumModus.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.OneOrMoreChecked
+        Me.cboZeitraumModus.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboZeitraumModus.ContextMenuInt = Nothing
         Me.cboZeitraumModus.DisplayMember = ""
         Me.cboZeitraumModus.DisplayText = ""
@@ -715,7 +715,7 @@ Partial Class frmAssiAnalysisBatBase
         Me.cboZeitraumModus.TextColor = System.Drawing.Color.Black
         Me.cboZeitraumModus.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboZeitraumModus.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboZeitraumModus.Type = NORNERIO.Standard.Controls.Eingabe.eType.ListItem
+        Me.cboZeitraumModus.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboZeitraumModus.Value = ""
         Me.cboZeitraumModus.ValueMember = ""
         '
@@ -746,12 +746,12 @@ Partial Class frmAssiAnalysisBatBase
         Me.cboBeringungZuWiederfund.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboBeringungZuWiederfund.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboBeringungZuWiederfund.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboBeringungZuWiederfund.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.cboBeringungZuWiederfund.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboBeringungZuWiederfund.ButtonImageUser = Nothing
         Me.cboBeringungZuWiederfund.ButtonTabStop = False
         Me.cboBeringungZuWiederfund.ButtonToolTip = ""
         Me.cboBeringungZuWiederfund.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboBeringungZuWiederfund.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.OneOrMoreChecked
+        Me.cboBeringungZuWiederfund.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboBeringungZuWiederfund.ContextMenuInt = Nothing
         Me.cboBeringungZuWiederfund.DisplayMember = ""
         Me.cboBeringungZuWiederfund.DisplayText = ""
@@ -798,7 +798,7 @@ Partial Class frmAssiAnalysisBatBase
         Me.cboBeringungZuWiederfund.TextColor = System.Drawing.Color.Black
         Me.cboBeringungZuWiederfund.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboBeringungZuWiederfund.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboBeringungZuWiederfund.Type = NORNERIO.Standard.Controls.Eingabe.eType.ListItem
+        Me.cboBeringungZuWiederfund.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboBeringungZuWiederfund.Value = ""
         Me.cboBeringungZuWiederfund.ValueMember = ""
         '
@@ -810,12 +810,12 @@ Partial Class frmAssiAnalysisBatBase
         Me.cboWiederfund.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboWiederfund.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboWiederfund.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboWiederfund.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.cboWiederfund.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboWiederfund.ButtonImageUser = Nothing
         Me.cboWiederfund.ButtonTabStop = False
         Me.cboWiederfund.ButtonToolTip = ""
         Me.cboWiederfund.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboWiederfund.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.OneOrMoreChecked
+        Me.cboWiederfund.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboWiederfund.ContextMenuInt = Nothing
         Me.cboWiederfund.DisplayMember = ""
         Me.cboWiederfund.DisplayText = ""
@@ -862,7 +862,7 @@ Partial Class frmAssiAnalysisBatBase
         Me.cboWiederfund.TextColor = System.Drawing.Color.Black
         Me.cboWiederfund.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboWiederfund.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboWiederfund.Type = NORNERIO.Standard.Controls.Eingabe.eType.ListItem
+        Me.cboWiederfund.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboWiederfund.Value = ""
         Me.cboWiederfund.ValueMember = ""
         '
@@ -874,12 +874,12 @@ Partial Class frmAssiAnalysisBatBase
         Me.cboBeringung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboBeringung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboBeringung.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboBeringung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.cboBeringung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboBeringung.ButtonImageUser = Nothing
         Me.cboBeringung.ButtonTabStop = False
         Me.cboBeringung.ButtonToolTip = ""
         Me.cboBeringung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboBeringung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.OneOrMoreChecked
+        Me.cboBeringung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboBeringung.ContextMenuInt = Nothing
         Me.cboBeringung.DisplayMember = ""
         Me.cboBeringung.DisplayText = ""
@@ -926,7 +926,7 @@ Partial Class frmAssiAnalysisBatBase
         Me.cboBeringung.TextColor = System.Drawing.Color.Black
         Me.cboBeringung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboBeringung.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboBeringung.Type = NORNERIO.Standard.Controls.Eingabe.eType.ListItem
+        Me.cboBeringung.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboBeringung.Value = ""
         Me.cboBeringung.ValueMember = ""
         '
@@ -1059,12 +1059,12 @@ Partial Class frmAssiAnalysisBatBase
         Me.txtEndJahr.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtEndJahr.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtEndJahr.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtEndJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtEndJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtEndJahr.ButtonImageUser = Nothing
         Me.txtEndJahr.ButtonTabStop = False
         Me.txtEndJahr.ButtonToolTip = ""
         Me.txtEndJahr.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtEndJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.OneOrMoreChecked
+        Me.txtEndJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtEndJahr.ContextMenuInt = Nothing
         Me.txtEndJahr.DisplayMember = ""
         Me.txtEndJahr.DisplayText = ""
@@ -1111,7 +1111,7 @@ Partial Class frmAssiAnalysisBatBase
         Me.txtEndJahr.TextColor = System.Drawing.Color.Black
         Me.txtEndJahr.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtEndJahr.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtEndJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtEndJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtEndJahr.Value = ""
         Me.txtEndJahr.ValueMember = ""
         '
@@ -1123,12 +1123,12 @@ Partial Class frmAssiAnalysisBatBase
         Me.txtStartJahr.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtStartJahr.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtStartJahr.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtStartJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtStartJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtStartJahr.ButtonImageUser = Nothing
         Me.txtStartJahr.ButtonTabStop = False
         Me.txtStartJahr.ButtonToolTip = ""
         Me.txtStartJahr.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtStartJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.OneOrMoreChecked
+        Me.txtStartJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtStartJahr.ContextMenuInt = Nothing
         Me.txtStartJahr.DisplayMember = ""
         Me.txtStartJahr.DisplayText = ""
@@ -1175,7 +1175,7 @@ Partial Class frmAssiAnalysisBatBase
         Me.txtStartJahr.TextColor = System.Drawing.Color.Black
         Me.txtStartJahr.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtStartJahr.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtStartJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtStartJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtStartJahr.Value = ""
         Me.txtStartJahr.ValueMember = ""
         '
@@ -1288,12 +1288,12 @@ Partial Class frmAssiAnalysisBatBase
         Me.cboShapeField.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboShapeField.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboShapeField.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboShapeField.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.cboShapeField.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboShapeField.ButtonImageUser = Nothing
         Me.cboShapeField.ButtonTabStop = False
         Me.cboShapeField.ButtonToolTip = ""
         Me.cboShapeField.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboShapeField.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.OneOrMoreChecked
+        Me.cboShapeField.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboShapeField.ContextMenuInt = Nothing
         Me.cboShapeField.DisplayMember = ""
         Me.cboShapeField.DisplayText = ""
@@ -1340,7 +1340,7 @@ Partial Class frmAssiAnalysisBatBase
         Me.cboShapeField.TextColor = System.Drawing.Color.Black
         Me.cboShapeField.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboShapeField.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboShapeField.Type = NORNERIO.Standard.Controls.Eingabe.eType.ListItem
+        Me.cboShapeField.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboShapeField.Value = ""
         Me.cboShapeField.ValueMember = ""
         '
@@ -1354,12 +1354,12 @@ Partial Class frmAssiAnalysisBatBase
         Me.txtShapeFile.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtShapeFile.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtShapeFile.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtShapeFile.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtShapeFile.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtShapeFile.ButtonImageUser = Nothing
         Me.txtShapeFile.ButtonTabStop = False
         Me.txtShapeFile.ButtonToolTip = ""
         Me.txtShapeFile.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtShapeFile.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.OneOrMoreChecked
+        Me.txtShapeFile.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtShapeFile.ContextMenuInt = Nothing
         Me.txtShapeFile.DisplayMember = ""
         Me.txtShapeFile.DisplayText = ""
@@ -1406,7 +1406,7 @@ Partial Class frmAssiAnalysisBatBase
         Me.txtShapeFile.TextColor = System.Drawing.Color.Black
         Me.txtShapeFile.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtShapeFile.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtShapeFile.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtShapeFile.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtShapeFile.Value = ""
         Me.txtShapeFile.ValueMember = ""
         '

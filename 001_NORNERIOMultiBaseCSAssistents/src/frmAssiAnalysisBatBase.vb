@@ -20,7 +20,7 @@ Public Class frmAssiAnalysisBatBase
   Public ReadOnly Property DataSourceModus As clsEnums.eDataSourceMode
     Get
       ' Any state other than optDataBase being checked counts as the current filter.
-      If optDataBase.Checked Then Return clsEnums.eDataSourceMode.DataBase Else Return clsEnums.eDataSourceMode.Filter
+      If optDataBase.Checked Then Return clsEnums.eDataSourceMode.DataBase Else Return clsEnums.eDataSourceMode.ActiveFilter
     End Get
   End Property
   ''' <summary>
@@ -521,7 +521,7 @@ Public Class frmAssiAnalysisBatBase
       End If
       ' The checks run in order: the file exists, it opens, it holds polygons, its projection
       ' gives an EPSG code, and the chosen field exists. Each check relies on the one before it.
-      Shape = clsFunctions.OpenShapeFile(Me.txtShapeFile.Value)
+      Shape = NORNERIO.Standard.GIS.clsFunctions.OpenShapeFile(Me.txtShapeFile.Value)
       If Shape Is Nothing Then
         MessageBox.Show("Die Shape-Datei konnte nicht geöffnet werden.",
                         cApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -657,7 +657,7 @@ Public Class frmAssiAnalysisBatBase
 
       If Not IO.File.Exists(Me.txtShapeFile.Value) Then Exit Sub
 
-      mShape = clsFunctions.OpenShapeFile(Me.txtShapeFile.Value)
+      mShape = NORNERIO.Standard.GIS.clsFunctions.OpenShapeFile(Me.txtShapeFile.Value)
       If mShape Is Nothing Then Exit Sub
 
       If Not mShape.FeatureType = FeatureType.Polygon Then
@@ -709,45 +709,45 @@ Public Class frmAssiAnalysisBatBase
 
     Select Case Me.AnalysisType
       Case clsEnums.eAnalysisTypeBatBase.DatasourceSelection
-        _App.System.ShowHelp(clsEnums.eHelpContext.Main, "")
+        _App.System.ShowHelp(clsEnums.eHelpContext.Allgemeines, "")
       Case clsEnums.eAnalysisTypeBatBase.NotFoundBeringungCountMeansLos
-        _App.System.ShowHelp(clsEnums.eHelpContext.Main, "")
+        _App.System.ShowHelp(clsEnums.eHelpContext.Allgemeines, "")
       Case clsEnums.eAnalysisTypeBatBase.BatsPerDecadeRegion
-        _App.System.ShowHelp(clsEnums.eHelpContext.Main, "")
+        _App.System.ShowHelp(clsEnums.eHelpContext.Allgemeines, "")
       Case clsEnums.eAnalysisTypeBatBase.BatsPerDecadeSum
-        _App.System.ShowHelp(clsEnums.eHelpContext.Main, "")
+        _App.System.ShowHelp(clsEnums.eHelpContext.Allgemeines, "")
       Case clsEnums.eAnalysisTypeBatBase.BeringerIDs
-        _App.System.ShowHelp(clsEnums.eHelpContext.Main, "")
+        _App.System.ShowHelp(clsEnums.eHelpContext.Allgemeines, "")
       Case clsEnums.eAnalysisTypeBatBase.NotKnownText
-        _App.System.ShowHelp(clsEnums.eHelpContext.Main, "")
+        _App.System.ShowHelp(clsEnums.eHelpContext.Allgemeines, "")
       Case clsEnums.eAnalysisTypeBatBase.BeringerStatistikRegion
-        _App.System.ShowHelp(clsEnums.eHelpContext.Main, "")
+        _App.System.ShowHelp(clsEnums.eHelpContext.Allgemeines, "")
       Case clsEnums.eAnalysisTypeBatBase.BeringerStatistikShapeRegion
-        _App.System.ShowHelp(clsEnums.eHelpContext.Main, "")
+        _App.System.ShowHelp(clsEnums.eHelpContext.Allgemeines, "")
       Case clsEnums.eAnalysisTypeBatBase.BatsPerDecadeWinterKolonie
-        _App.System.ShowHelp(clsEnums.eHelpContext.Main, "")
+        _App.System.ShowHelp(clsEnums.eHelpContext.Allgemeines, "")
       Case clsEnums.eAnalysisTypeBatBase.BatsPerDecadeShapeRegion
-        _App.System.ShowHelp(clsEnums.eHelpContext.Main, "")
+        _App.System.ShowHelp(clsEnums.eHelpContext.Allgemeines, "")
       Case clsEnums.eAnalysisTypeBatBase.BeringerStatistik
-        _App.System.ShowHelp(clsEnums.eHelpContext.Main, "")
+        _App.System.ShowHelp(clsEnums.eHelpContext.Allgemeines, "")
       Case clsEnums.eAnalysisTypeBatBase.NotFoundBeringungCount
-        _App.System.ShowHelp(clsEnums.eHelpContext.Main, "")
+        _App.System.ShowHelp(clsEnums.eHelpContext.Allgemeines, "")
       Case clsEnums.eAnalysisTypeBatBase.NotFoundBeringungName
-        _App.System.ShowHelp(clsEnums.eHelpContext.Main, "")
+        _App.System.ShowHelp(clsEnums.eHelpContext.Allgemeines, "")
       Case clsEnums.eAnalysisTypeBatBase.Bundeslaenderauswahl
-        _App.System.ShowHelp(clsEnums.eHelpContext.Main, "")
+        _App.System.ShowHelp(clsEnums.eHelpContext.Allgemeines, "")
       Case clsEnums.eAnalysisTypeBatBase.BatsPerDecade
-        _App.System.ShowHelp(clsEnums.eHelpContext.Main, "")
+        _App.System.ShowHelp(clsEnums.eHelpContext.Allgemeines, "")
       Case clsEnums.eAnalysisTypeBatBase.FoundBeringungBats
-        _App.System.ShowHelp(clsEnums.eHelpContext.Main, "")
+        _App.System.ShowHelp(clsEnums.eHelpContext.Allgemeines, "")
       Case clsEnums.eAnalysisTypeBatBase.FoundBeringungFindings
-        _App.System.ShowHelp(clsEnums.eHelpContext.Main, "")
+        _App.System.ShowHelp(clsEnums.eHelpContext.Allgemeines, "")
       Case clsEnums.eAnalysisTypeBatBase.BeringerTaxa
-        _App.System.ShowHelp(clsEnums.eHelpContext.Main, "")
+        _App.System.ShowHelp(clsEnums.eHelpContext.Allgemeines, "")
       Case clsEnums.eAnalysisTypeBatBase.Jahresbericht
-        _App.System.ShowHelp(clsEnums.eHelpContext.Main, "")
+        _App.System.ShowHelp(clsEnums.eHelpContext.Allgemeines, "")
       Case Else
-        _App.System.ShowHelp(clsEnums.eHelpContext.Main, "")
+        _App.System.ShowHelp(clsEnums.eHelpContext.Allgemeines, "")
     End Select
   End Sub
 

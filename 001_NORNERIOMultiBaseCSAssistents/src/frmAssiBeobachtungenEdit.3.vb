@@ -54,7 +54,7 @@ Partial Public Class frmAssiBeobachtungenEdit
             ElseIf optSelected.Checked Then
                 Return clsEnums.eDataSourceMode.SelectedEntrys
             Else
-                Return clsEnums.eDataSourceMode.Filter
+                Return clsEnums.eDataSourceMode.ActiveFilter
             End If
         End Get
         Set(value As clsEnums.eDataSourceMode)

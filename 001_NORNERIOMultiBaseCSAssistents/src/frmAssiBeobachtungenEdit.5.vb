@@ -123,13 +123,13 @@ Partial Public Class frmAssiBeobachtungenEdit
                 Me.txtGeprueft_GeprueftDurch.Refresh()
 
                 Me.txtGeprueft_GeprueftAm.Value = ""
-                Me.txtGeprueft_GeprueftAm.Type = Eingabe.eType.DateNumeric
+                Me.txtGeprueft_GeprueftAm.Type = Eingabe.eType.Datum
                 ' The date of the check accepts only digits and dots, so it is entered as
                 ' day.month.year separated by dots. Slashes and dashes cannot be typed.
                 Me.txtGeprueft_GeprueftAm.AllowedChars = "0123456789."
 
                 Me.txtGeprueft_GeprueftInfo.Value = ""
-                Me.txtGeprueft_GeprueftInfo.Type = Eingabe.eType.TextOhneFilter
+                Me.txtGeprueft_GeprueftInfo.Type = Eingabe.eType.Textbox
                 ' The info text is cleared and reset to unfiltered text, so no character set from
                 ' an earlier setup carries over.
                 Me.txtGeprueft_GeprueftInfo.AllowedChars = ""
@@ -140,7 +140,7 @@ Partial Public Class frmAssiBeobachtungenEdit
                 ' the character set reset. Anzahl is therefore not limited to digits, unlike
                 ' Anzahl_m in the numeric group below.
                 Me.txtEingabe_Wert.Value = ""
-                Me.txtEingabe_Wert.Type = Eingabe.eType.TextOhneFilter
+                Me.txtEingabe_Wert.Type = Eingabe.eType.Textbox
                 Me.txtEingabe_Wert.AllowedChars = ""
 
             Case eEditDataField.ID_Beobachtung_Bearbeiter,
@@ -183,7 +183,7 @@ Partial Public Class frmAssiBeobachtungenEdit
                 ' Every numeric-style field in this form uses the DateNumeric type. What separates
                 ' dates, counts and coordinates is only AllowedChars.
                 Me.txtEingabe_Wert.Value = ""
-                Me.txtEingabe_Wert.Type = Eingabe.eType.DateNumeric
+                Me.txtEingabe_Wert.Type = Eingabe.eType.Datum
                 ' Date parts, counts, depths and amounts accept digits only. A decimal separator
                 ' or a minus sign cannot be typed, so only whole non-negative numbers can be
                 ' entered.
@@ -195,14 +195,14 @@ Partial Public Class frmAssiBeobachtungenEdit
                  eEditDataField.GPS_BreiteY_bis
 
                 Me.txtEingabe_Wert.Value = ""
-                Me.txtEingabe_Wert.Type = Eingabe.eType.DateNumeric
+                Me.txtEingabe_Wert.Type = Eingabe.eType.Datum
                 ' GPS coordinates allow a comma but no dot or minus sign. A value is entered with
                 ' a decimal comma, such as 12,345, and a negative coordinate cannot be typed.
                 Me.txtEingabe_Wert.AllowedChars = "0123456789,"
 
             Case eEditDataField.Bergbau_Koordinaten_XY
                 Me.txtEingabe_Wert.Value = ""
-                Me.txtEingabe_Wert.Type = Eingabe.eType.DateNumeric
+                Me.txtEingabe_Wert.Type = Eingabe.eType.Datum
                 ' Mining coordinates accept digits, comma, dot, colon, space and the letters X and
                 ' Y. That lets a pair such as X: 12.5 Y: 30,1 be typed as one text.
                 Me.txtEingabe_Wert.AllowedChars = "0123456789,.: XY"
@@ -211,7 +211,7 @@ Partial Public Class frmAssiBeobachtungenEdit
                  eEditDataField.Funddatum_Datum_bis
 
                 Me.txtEingabe_Wert.Value = ""
-                Me.txtEingabe_Wert.Type = Eingabe.eType.DateNumeric
+                Me.txtEingabe_Wert.Type = Eingabe.eType.Datum
                 ' Full from/to dates accept digits and dots only, the same set as the check date
                 ' above.
                 Me.txtEingabe_Wert.AllowedChars = "0123456789."
@@ -219,7 +219,7 @@ Partial Public Class frmAssiBeobachtungenEdit
             Case eEditDataField.Funddatum_Datumstyp
 
                 Me.txtEingabe_Wert.Value = ""
-                Me.txtEingabe_Wert.Type = Eingabe.eType.DateNumeric
+                Me.txtEingabe_Wert.Type = Eingabe.eType.Datum
                 ' The date-type field accepts digits and a slash, and no dots. Its format differs
                 ' from the full date fields.
                 Me.txtEingabe_Wert.AllowedChars = "0123456789/"
@@ -950,7 +950,7 @@ Partial Public Class frmAssiBeobachtungenEdit
                 Me.txtEingabe_Wert.Value = ""
                 ' The collection number fields and the collector field listed in this Case get the
                 ' shared txtEingabe_Wert as unfiltered text.
-                Me.txtEingabe_Wert.Type = Eingabe.eType.TextOhneFilter
+                Me.txtEingabe_Wert.Type = Eingabe.eType.Textbox
                 Me.txtEingabe_Wert.AllowedChars = ""
 
             Case eEditDataField.Status_ID_Status_Einheit
@@ -1091,7 +1091,7 @@ Partial Public Class frmAssiBeobachtungenEdit
                 Me.txtEingabe_Wert.Value = ""
                 ' The TK fields are edited as free text rather than as a lookup or digits-only
                 ' input.
-                Me.txtEingabe_Wert.Type = Eingabe.eType.TextOhneFilter
+                Me.txtEingabe_Wert.Type = Eingabe.eType.Textbox
                 Me.txtEingabe_Wert.AllowedChars = ""
 
             Case eEditDataField.BeobGruppe_ID_Naehe
@@ -1212,7 +1212,7 @@ Partial Public Class frmAssiBeobachtungenEdit
 
                 Me.txtEingabe_Wert.Value = ""
                 ' Lichtung and Fundort_Vorkommen use unfiltered text on the shared input control.
-                Me.txtEingabe_Wert.Type = Eingabe.eType.TextOhneFilter
+                Me.txtEingabe_Wert.Type = Eingabe.eType.Textbox
                 Me.txtEingabe_Wert.AllowedChars = ""
 
             ' The frequency level is chosen from a list; the numeric count fields above are typed
@@ -1237,7 +1237,7 @@ Partial Public Class frmAssiBeobachtungenEdit
                 Me.txtEingabe_Wert.Value = ""
                 ' The inventory page number is unfiltered text, so non-digit characters can be
                 ' typed.
-                Me.txtEingabe_Wert.Type = Eingabe.eType.TextOhneFilter
+                Me.txtEingabe_Wert.Type = Eingabe.eType.Textbox
                 Me.txtEingabe_Wert.AllowedChars = ""
 
             Case eEditDataField.BeobGruppe_Gruppenname
@@ -1245,7 +1245,7 @@ Partial Public Class frmAssiBeobachtungenEdit
                 ' The group name is the only field prepared on txtEingabeBemerkung_Wert instead of
                 ' txtEingabe_Wert.
                 Me.txtEingabeBemerkung_Wert.Value = ""
-                Me.txtEingabeBemerkung_Wert.Type = Eingabe.eType.TextOhneFilter
+                Me.txtEingabeBemerkung_Wert.Type = Eingabe.eType.Textbox
                 Me.txtEingabeBemerkung_Wert.AllowedChars = ""
 
             Case eEditDataField.ID_Beobachtung_Gefaehrung_Stufe
@@ -1299,7 +1299,7 @@ Partial Public Class frmAssiBeobachtungenEdit
 
                 Me.txtEingabe_Wert.Value = ""
                 ' The user-defined ID fields are edited as unfiltered text.
-                Me.txtEingabe_Wert.Type = Eingabe.eType.TextOhneFilter
+                Me.txtEingabe_Wert.Type = Eingabe.eType.Textbox
                 Me.txtEingabe_Wert.AllowedChars = ""
 
             Case eEditDataField.User_Kartierung_ID_User_Kartierung_Typ_1,
@@ -1475,7 +1475,7 @@ Partial Public Class frmAssiBeobachtungenEdit
                 Me.txtEingabe_Wert.Value = ""
                 ' The dig area, dig type and dig dates are all unfiltered text, so the dig dates
                 ' get no character restriction, unlike the Funddatum dates.
-                Me.txtEingabe_Wert.Type = Eingabe.eType.TextOhneFilter
+                Me.txtEingabe_Wert.Type = Eingabe.eType.Textbox
                 Me.txtEingabe_Wert.AllowedChars = ""
 
             Case eEditDataField.ID_Beobachtung_Verhalten_Fauna

@@ -354,12 +354,12 @@ Partial Class frmAssiBeobachtungenEdit
         Me.txtStatusError_Text.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtStatusError_Text.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtStatusError_Text.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtStatusError_Text.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.only2Points
+        Me.txtStatusError_Text.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtStatusError_Text.ButtonImageUser = Nothing
         Me.txtStatusError_Text.ButtonTabStop = False
         Me.txtStatusError_Text.ButtonToolTip = ""
         Me.txtStatusError_Text.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtStatusError_Text.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Tag
+        Me.txtStatusError_Text.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtStatusError_Text.ContextMenuInt = Nothing
         Me.txtStatusError_Text.DisplayMember = ""
         Me.txtStatusError_Text.DisplayText = ""
@@ -406,7 +406,7 @@ Partial Class frmAssiBeobachtungenEdit
         Me.txtStatusError_Text.TextColor = System.Drawing.Color.Black
         Me.txtStatusError_Text.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtStatusError_Text.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtStatusError_Text.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtStatusError_Text.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtStatusError_Text.Value = ""
         Me.txtStatusError_Text.ValueMember = ""
         '
@@ -460,12 +460,12 @@ Partial Class frmAssiBeobachtungenEdit
         Me.txtEingabe_Fundpunkt.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtEingabe_Fundpunkt.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtEingabe_Fundpunkt.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtEingabe_Fundpunkt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.only2Points
+        Me.txtEingabe_Fundpunkt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtEingabe_Fundpunkt.ButtonImageUser = Nothing
         Me.txtEingabe_Fundpunkt.ButtonTabStop = False
         Me.txtEingabe_Fundpunkt.ButtonToolTip = ""
         Me.txtEingabe_Fundpunkt.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtEingabe_Fundpunkt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Tag
+        Me.txtEingabe_Fundpunkt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtEingabe_Fundpunkt.ContextMenuInt = Nothing
         Me.txtEingabe_Fundpunkt.DisplayMember = ""
         Me.txtEingabe_Fundpunkt.DisplayText = ""
@@ -512,7 +512,7 @@ Partial Class frmAssiBeobachtungenEdit
         Me.txtEingabe_Fundpunkt.TextColor = System.Drawing.Color.Black
         Me.txtEingabe_Fundpunkt.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtEingabe_Fundpunkt.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtEingabe_Fundpunkt.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtEingabe_Fundpunkt.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtEingabe_Fundpunkt.Value = ""
         Me.txtEingabe_Fundpunkt.ValueMember = ""
         '
@@ -537,12 +537,12 @@ Partial Class frmAssiBeobachtungenEdit
         Me.txtEingabeBemerkung_Wert.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtEingabeBemerkung_Wert.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtEingabeBemerkung_Wert.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtEingabeBemerkung_Wert.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.only2Points
+        Me.txtEingabeBemerkung_Wert.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtEingabeBemerkung_Wert.ButtonImageUser = Nothing
         Me.txtEingabeBemerkung_Wert.ButtonTabStop = False
         Me.txtEingabeBemerkung_Wert.ButtonToolTip = ""
         Me.txtEingabeBemerkung_Wert.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtEingabeBemerkung_Wert.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Tag
+        Me.txtEingabeBemerkung_Wert.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtEingabeBemerkung_Wert.ContextMenuInt = Nothing
         Me.txtEingabeBemerkung_Wert.DisplayMember = ""
         Me.txtEingabeBemerkung_Wert.DisplayText = ""
@@ -589,7 +589,7 @@ Partial Class frmAssiBeobachtungenEdit
         Me.txtEingabeBemerkung_Wert.TextColor = System.Drawing.Color.Black
         Me.txtEingabeBemerkung_Wert.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtEingabeBemerkung_Wert.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtEingabeBemerkung_Wert.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtEingabeBemerkung_Wert.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtEingabeBemerkung_Wert.Value = ""
         Me.txtEingabeBemerkung_Wert.ValueMember = ""
         '
@@ -615,12 +615,12 @@ Partial Class frmAssiBeobachtungenEdit
         Me.txtGeprueft_GeprueftInfo.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtGeprueft_GeprueftInfo.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtGeprueft_GeprueftInfo.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtGeprueft_GeprueftInfo.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.only2Points
+        Me.txtGeprueft_GeprueftInfo.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtGeprueft_GeprueftInfo.ButtonImageUser = Nothing
         Me.txtGeprueft_GeprueftInfo.ButtonTabStop = False
         Me.txtGeprueft_GeprueftInfo.ButtonToolTip = ""
         Me.txtGeprueft_GeprueftInfo.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtGeprueft_GeprueftInfo.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Tag
+        Me.txtGeprueft_GeprueftInfo.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtGeprueft_GeprueftInfo.ContextMenuInt = Nothing
         Me.txtGeprueft_GeprueftInfo.DisplayMember = ""
         Me.txtGeprueft_GeprueftInfo.DisplayText = ""
@@ -667,7 +667,7 @@ Partial Class frmAssiBeobachtungenEdit
         Me.txtGeprueft_GeprueftInfo.TextColor = System.Drawing.Color.Black
         Me.txtGeprueft_GeprueftInfo.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtGeprueft_GeprueftInfo.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtGeprueft_GeprueftInfo.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtGeprueft_GeprueftInfo.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtGeprueft_GeprueftInfo.Value = ""
         Me.txtGeprueft_GeprueftInfo.ValueMember = ""
         '
@@ -744,12 +744,12 @@ Partial Class frmAssiBeobachtungenEdit
         Me.txtGeprueft_GeprueftAm.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtGeprueft_GeprueftAm.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtGeprueft_GeprueftAm.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtGeprueft_GeprueftAm.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.only2Points
+        Me.txtGeprueft_GeprueftAm.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtGeprueft_GeprueftAm.ButtonImageUser = Nothing
         Me.txtGeprueft_GeprueftAm.ButtonTabStop = False
         Me.txtGeprueft_GeprueftAm.ButtonToolTip = ""
         Me.txtGeprueft_GeprueftAm.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtGeprueft_GeprueftAm.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Tag
+        Me.txtGeprueft_GeprueftAm.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtGeprueft_GeprueftAm.ContextMenuInt = Nothing
         Me.txtGeprueft_GeprueftAm.DisplayMember = ""
         Me.txtGeprueft_GeprueftAm.DisplayText = ""
@@ -796,7 +796,7 @@ Partial Class frmAssiBeobachtungenEdit
         Me.txtGeprueft_GeprueftAm.TextColor = System.Drawing.Color.Black
         Me.txtGeprueft_GeprueftAm.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtGeprueft_GeprueftAm.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtGeprueft_GeprueftAm.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtGeprueft_GeprueftAm.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtGeprueft_GeprueftAm.Value = ""
         Me.txtGeprueft_GeprueftAm.ValueMember = ""
         '
@@ -831,12 +831,12 @@ Partial Class frmAssiBeobachtungenEdit
         Me.txtEingabe_Wert.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtEingabe_Wert.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtEingabe_Wert.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtEingabe_Wert.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.only2Points
+        Me.txtEingabe_Wert.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtEingabe_Wert.ButtonImageUser = Nothing
         Me.txtEingabe_Wert.ButtonTabStop = False
         Me.txtEingabe_Wert.ButtonToolTip = ""
         Me.txtEingabe_Wert.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtEingabe_Wert.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Tag
+        Me.txtEingabe_Wert.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtEingabe_Wert.ContextMenuInt = Nothing
         Me.txtEingabe_Wert.DisplayMember = ""
         Me.txtEingabe_Wert.DisplayText = ""
@@ -883,7 +883,7 @@ Partial Class frmAssiBeobachtungenEdit
         Me.txtEingabe_Wert.TextColor = System.Drawing.Color.Black
         Me.txtEingabe_Wert.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtEingabe_Wert.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtEingabe_Wert.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtEingabe_Wert.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtEingabe_Wert.Value = ""
         Me.txtEingabe_Wert.ValueMember = ""
         '
@@ -992,12 +992,12 @@ Partial Class frmAssiBeobachtungenEdit
         Me.cboField.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboField.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboField.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboField.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.only2Points
+        Me.cboField.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboField.ButtonImageUser = Nothing
         Me.cboField.ButtonTabStop = False
         Me.cboField.ButtonToolTip = ""
         Me.cboField.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboField.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Tag
+        Me.cboField.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboField.ContextMenuInt = Nothing
         Me.cboField.DisplayMember = ""
         Me.cboField.DisplayText = ""
@@ -1044,7 +1044,7 @@ Partial Class frmAssiBeobachtungenEdit
         Me.cboField.TextColor = System.Drawing.Color.Black
         Me.cboField.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboField.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.cboField.Type = NORNERIO.Standard.Controls.Eingabe.eType.Field
+        Me.cboField.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.cboField.Value = ""
         Me.cboField.ValueMember = ""
         '

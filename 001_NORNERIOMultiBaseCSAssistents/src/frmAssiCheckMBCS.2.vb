@@ -205,9 +205,9 @@ Partial Public Class frmAssiCheckMBCS
             ' Returns none for an external check. For an internal check, optDataBase selects
             ' MultiBaseCS_Datenbank and any other choice selects Create_Datenbank.
             If IsCheckInternDataBase = False Then
-                Return BaseClasses.clsEnums.eDataSourceMode.none
+                Return BaseClasses.clsEnums.eDataSourceMode.EmptyDataBase
             Else
-                Return If(optDataBase.Checked = True, BaseClasses.clsEnums.eDataSourceMode.MultiBaseCS_Datenbank, BaseClasses.clsEnums.eDataSourceMode.Create_Datenbank)
+                Return If(optDataBase.Checked = True, BaseClasses.clsEnums.eDataSourceMode.DataBase, BaseClasses.clsEnums.eDataSourceMode.DataBase)
             End If
         End Get
     End Property

@@ -447,12 +447,12 @@ Partial Class frmAssiCheckMBCS
         Me.txtFile.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtFile.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtFile.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtFile.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Datei
+        Me.txtFile.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtFile.ButtonImageUser = Nothing
         Me.txtFile.ButtonTabStop = False
         Me.txtFile.ButtonToolTip = ""
         Me.txtFile.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtFile.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Anzeigen
+        Me.txtFile.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtFile.ContextMenuInt = Nothing
         Me.txtFile.DisplayMember = ""
         Me.txtFile.DisplayText = ""
@@ -500,7 +500,7 @@ Partial Class frmAssiCheckMBCS
         Me.txtFile.TextColor = System.Drawing.Color.Black
         Me.txtFile.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtFile.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtFile.Type = NORNERIO.Standard.Controls.Eingabe.eType.Datei
+        Me.txtFile.Type = NORNERIO.Standard.Controls.Eingabe.eType.FileOpen
         Me.txtFile.Value = ""
         Me.txtFile.ValueMember = ""
         '
@@ -850,12 +850,12 @@ Partial Class frmAssiCheckMBCS
         Me.txtPuffer.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtPuffer.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtPuffer.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtPuffer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Datei
+        Me.txtPuffer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtPuffer.ButtonImageUser = Nothing
         Me.txtPuffer.ButtonTabStop = False
         Me.txtPuffer.ButtonToolTip = ""
         Me.txtPuffer.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtPuffer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Anzeigen
+        Me.txtPuffer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtPuffer.ContextMenuInt = Nothing
         Me.txtPuffer.DisplayMember = ""
         Me.txtPuffer.DisplayText = ""
@@ -903,7 +903,7 @@ Partial Class frmAssiCheckMBCS
         Me.txtPuffer.TextColor = System.Drawing.Color.Black
         Me.txtPuffer.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtPuffer.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtPuffer.Type = NORNERIO.Standard.Controls.Eingabe.eType.Datei
+        Me.txtPuffer.Type = NORNERIO.Standard.Controls.Eingabe.eType.FileOpen
         Me.txtPuffer.Value = ""
         Me.txtPuffer.ValueMember = ""
         '
@@ -1029,12 +1029,12 @@ Partial Class frmAssiCheckMBCS
         Me.txtCheckCompareDBExtern.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtCheckCompareDBExtern.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtCheckCompareDBExtern.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtCheckCompareDBExtern.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Datei
+        Me.txtCheckCompareDBExtern.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtCheckCompareDBExtern.ButtonImageUser = Nothing
         Me.txtCheckCompareDBExtern.ButtonTabStop = False
         Me.txtCheckCompareDBExtern.ButtonToolTip = "Datenbank auswählen ..."
         Me.txtCheckCompareDBExtern.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtCheckCompareDBExtern.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Anzeigen
+        Me.txtCheckCompareDBExtern.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtCheckCompareDBExtern.ContextMenuInt = Nothing
         Me.txtCheckCompareDBExtern.DisplayMember = ""
         Me.txtCheckCompareDBExtern.DisplayText = ""
@@ -1082,7 +1082,7 @@ Partial Class frmAssiCheckMBCS
         Me.txtCheckCompareDBExtern.TextColor = System.Drawing.Color.Black
         Me.txtCheckCompareDBExtern.TextReadOnlyBackColor = System.Drawing.Color.White
         Me.txtCheckCompareDBExtern.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtCheckCompareDBExtern.Type = NORNERIO.Standard.Controls.Eingabe.eType.Datei
+        Me.txtCheckCompareDBExtern.Type = NORNERIO.Standard.Controls.Eingabe.eType.FileOpen
         Me.txtCheckCompareDBExtern.Value = ""
         Me.txtCheckCompareDBExtern.ValueMember = ""
         '
@@ -1140,12 +1140,12 @@ Partial Class frmAssiCheckMBCS
         Me.txtFilesFolder.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtFilesFolder.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtFilesFolder.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtFilesFolder.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Datei
+        Me.txtFilesFolder.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtFilesFolder.ButtonImageUser = Nothing
         Me.txtFilesFolder.ButtonTabStop = False
         Me.txtFilesFolder.ButtonToolTip = "Verzeichnis auswählen ..."
         Me.txtFilesFolder.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtFilesFolder.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Anzeigen
+        Me.txtFilesFolder.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtFilesFolder.ContextMenuInt = Nothing
         Me.txtFilesFolder.DisplayMember = ""
         Me.txtFilesFolder.DisplayText = ""
@@ -1193,7 +1193,7 @@ Partial Class frmAssiCheckMBCS
         Me.txtFilesFolder.TextColor = System.Drawing.Color.Black
         Me.txtFilesFolder.TextReadOnlyBackColor = System.Drawing.Color.White
         Me.txtFilesFolder.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtFilesFolder.Type = NORNERIO.Standard.Controls.Eingabe.eType.Ordner
+        Me.txtFilesFolder.Type = NORNERIO.Standard.Controls.Eingabe.eType.FolderSelect
         Me.txtFilesFolder.Value = ""
         Me.txtFilesFolder.ValueMember = ""
         '

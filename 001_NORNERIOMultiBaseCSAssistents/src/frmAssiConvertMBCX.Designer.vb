@@ -216,12 +216,12 @@ Partial Class frmAssiConvertMBCX
         Me.txtMBCS.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtMBCS.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtMBCS.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtMBCS.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Search
+        Me.txtMBCS.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtMBCS.ButtonImageUser = Nothing
         Me.txtMBCS.ButtonTabStop = False
         Me.txtMBCS.ButtonToolTip = ""
         Me.txtMBCS.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtMBCS.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Contains
+        Me.txtMBCS.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtMBCS.ContextMenuInt = Nothing
         Me.txtMBCS.DisplayMember = ""
         Me.txtMBCS.DisplayText = ""
@@ -268,7 +268,7 @@ Partial Class frmAssiConvertMBCX
         Me.txtMBCS.TextColor = System.Drawing.Color.Black
         Me.txtMBCS.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtMBCS.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtMBCS.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtMBCS.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtMBCS.Value = ""
         Me.txtMBCS.ValueMember = ""
         '
@@ -280,12 +280,12 @@ Partial Class frmAssiConvertMBCX
         Me.txtMBCX.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtMBCX.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtMBCX.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtMBCX.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Search
+        Me.txtMBCX.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtMBCX.ButtonImageUser = Nothing
         Me.txtMBCX.ButtonTabStop = False
         Me.txtMBCX.ButtonToolTip = ""
         Me.txtMBCX.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtMBCX.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Contains
+        Me.txtMBCX.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtMBCX.ContextMenuInt = Nothing
         Me.txtMBCX.DisplayMember = ""
         Me.txtMBCX.DisplayText = ""
@@ -332,7 +332,7 @@ Partial Class frmAssiConvertMBCX
         Me.txtMBCX.TextColor = System.Drawing.Color.Black
         Me.txtMBCX.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtMBCX.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtMBCX.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtMBCX.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtMBCX.Value = ""
         Me.txtMBCX.ValueMember = ""
         '

@@ -10,9 +10,9 @@ Public Class frmAssiDeleteBeobachtungen
     Public ReadOnly Property DataSourceModus As clsEnums.eDataSourceMode
         Get
             If Me.optFilter.Checked = True Then
-                Return clsEnums.eDataSourceMode.Filter
+                Return clsEnums.eDataSourceMode.ActiveFilter
             Else
-                Return clsEnums.eDataSourceMode.SelectedObjects
+                Return clsEnums.eDataSourceMode.SelectedEntrys
             End If
         End Get
     End Property

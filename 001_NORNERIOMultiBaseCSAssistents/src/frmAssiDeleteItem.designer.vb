@@ -232,12 +232,12 @@ Partial Class frmAssiDeleteItem
 		Me.txtReplace.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
 		Me.txtReplace.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
 		Me.txtReplace.BackGroundColor = System.Drawing.Color.Empty
-		Me.txtReplace.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Ordner
+		Me.txtReplace.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
 		Me.txtReplace.ButtonImageUser = Nothing
 		Me.txtReplace.ButtonTabStop = False
 		Me.txtReplace.ButtonToolTip = "Neuen Ort auswählen..."
 		Me.txtReplace.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-		Me.txtReplace.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.RemoveNotFounds
+		Me.txtReplace.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
 		Me.txtReplace.ContextMenuInt = Nothing
 		Me.txtReplace.DisplayMember = ""
 		Me.txtReplace.DisplayText = ""
@@ -285,7 +285,7 @@ Partial Class frmAssiDeleteItem
 		Me.txtReplace.TextColor = System.Drawing.Color.Black
 		Me.txtReplace.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
 		Me.txtReplace.TextReadOnlyColor = System.Drawing.Color.Black
-		Me.txtReplace.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+		Me.txtReplace.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
 		Me.txtReplace.Value = ""
 		Me.txtReplace.ValueMember = ""
 		'

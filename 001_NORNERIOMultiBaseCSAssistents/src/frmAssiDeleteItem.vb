@@ -192,7 +192,7 @@ Public Class frmAssiDeleteItem
 			' Access filters only NULL names. The other branches also drop empty names, using
 			' COALESCE on SQL Server and ISNULL otherwise.
 			Select Case _App.Database.DBMS
-				Case eDBMS.Access
+				Case eDBMS.eAccess
 					_ListSearch_SQL = "SELECT GUID_Beobachter,Beobachter,Ort,Bemerkung FROM tblBeobachter WHERE NOT GUID_Beobachter IN (" & GUIDs.ToString & ") AND Flag_Deleted=0 AND Flag_Visible=1 AND NOT Beobachter IS NULL ORDER BY Beobachter"
 				Case eDBMS.SqlServer
 					_ListSearch_SQL = "SELECT GUID_Beobachter,Beobachter,Ort,Bemerkung FROM tblBeobachter WHERE NOT GUID_Beobachter IN (" & GUIDs.ToString & ") AND Flag_Deleted=0 AND Flag_Visible=1 AND NOT COALESCE(Beobachter,'')='' ORDER BY Beobachter"
@@ -240,7 +240,7 @@ Public Class frmAssiDeleteItem
 			End Select
 
 			Select Case _App.Database.DBMS
-				Case eDBMS.Access
+				Case eDBMS.eAccess
 					_ListSearch_SQL = "SELECT GUID_Herkunft,Herkunft,Bemerkung FROM tblHerkunft WHERE NOT GUID_Herkunft IN (" & GUIDs.ToString & ") AND Flag_Deleted=0 AND Flag_Visible=1 AND NOT Herkunft IS NULL ORDER BY Herkunft"
 				Case eDBMS.SqlServer
 					_ListSearch_SQL = "SELECT GUID_Herkunft,Herkunft,Bemerkung FROM tblHerkunft WHERE NOT GUID_Herkunft IN (" & GUIDs.ToString & ") AND Flag_Deleted=0 AND Flag_Visible=1 AND NOT COALESCE(Herkunft,'')='' ORDER BY Herkunft"
@@ -288,7 +288,7 @@ Public Class frmAssiDeleteItem
 
 
 			Select Case _App.Database.DBMS
-				Case eDBMS.Access
+				Case eDBMS.eAccess
 					_ListSearch_SQL = "SELECT GUID_Atlas,Atlas,Bemerkung FROM tblAtlas WHERE NOT GUID_Atlas IN (" & GUIDs.ToString & ") AND Flag_Deleted=0 AND Flag_Visible=1 AND NOT Atlas IS NULL ORDER BY Atlas"
 				Case eDBMS.SqlServer
 					_ListSearch_SQL = "SELECT GUID_Atlas,Atlas,Bemerkung FROM tblAtlas WHERE NOT GUID_Atlas IN (" & GUIDs.ToString & ") AND Flag_Deleted=0 AND Flag_Visible=1 AND NOT COALESCE(Atlas,'')='' ORDER BY Atlas"
@@ -334,7 +334,7 @@ Public Class frmAssiDeleteItem
 			End Select
 
 			Select Case _App.Database.DBMS
-				Case eDBMS.Access
+				Case eDBMS.eAccess
 					_ListSearch_SQL = "SELECT GUID_Sammlung,Sammlung,Bemerkung FROM tblSammlung WHERE NOT GUID_Sammlung IN (" & GUIDs.ToString & ") AND Flag_Deleted=0 AND Flag_Visible=1 AND NOT Sammlung IS NULL ORDER BY Sammlung"
 				Case eDBMS.SqlServer
 					_ListSearch_SQL = "SELECT GUID_Sammlung,Sammlung,Bemerkung FROM tblSammlung WHERE NOT GUID_Sammlung IN (" & GUIDs.ToString & ") AND Flag_Deleted=0 AND Flag_Visible=1 AND NOT COALESCE(Sammlung,'')='' ORDER BY Sammlung"
@@ -383,7 +383,7 @@ Public Class frmAssiDeleteItem
 			End Select
 
 			Select Case _App.Database.DBMS
-				Case eDBMS.Access
+				Case eDBMS.eAccess
 					_ListSearch_SQL = "SELECT GUID_Literatur,Titel,Autor,Jahr FROM tblLiteratur WHERE NOT GUID_Literatur IN (" & GUIDs.ToString & ") AND Flag_Deleted=0 AND Flag_Visible=1 AND NOT Titel IS NULL ORDER BY Literatur"
 				Case eDBMS.SqlServer
 					_ListSearch_SQL = "SELECT GUID_Literatur,Titel,Autor,Jahr FROM tblLiteratur WHERE NOT GUID_Literatur IN (" & GUIDs.ToString & ") AND Flag_Deleted=0 AND Flag_Visible=1 AND NOT COALESCE(Titel,'')='' ORDER BY Literatur"

@@ -214,12 +214,12 @@ Partial Class frmAssiDeleteOrt
         Me.txtReplaceOrt.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtReplaceOrt.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtReplaceOrt.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtReplaceOrt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Auswählen
+        Me.txtReplaceOrt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtReplaceOrt.ButtonImageUser = Nothing
         Me.txtReplaceOrt.ButtonTabStop = False
         Me.txtReplaceOrt.ButtonToolTip = "Neuen Ort auswählen..."
         Me.txtReplaceOrt.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtReplaceOrt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ReadOnly
+        Me.txtReplaceOrt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtReplaceOrt.ContextMenuInt = Nothing
         Me.txtReplaceOrt.DisplayMember = ""
         Me.txtReplaceOrt.DisplayText = ""
@@ -267,7 +267,7 @@ Partial Class frmAssiDeleteOrt
         Me.txtReplaceOrt.TextColor = System.Drawing.Color.Black
         Me.txtReplaceOrt.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtReplaceOrt.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtReplaceOrt.Type = NORNERIO.Standard.Controls.Eingabe.eType.String_GUID
+        Me.txtReplaceOrt.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtReplaceOrt.Value = ""
         Me.txtReplaceOrt.ValueMember = ""
         '

@@ -226,12 +226,12 @@ Partial Class frmAssiExportBirdBase
         Me.cboExportType.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboExportType.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboExportType.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboExportType.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.FindImage
+        Me.cboExportType.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.cboExportType.ButtonImageUser = Nothing
         Me.cboExportType.ButtonTabStop = False
         Me.cboExportType.ButtonToolTip = ""
         Me.cboExportType.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboExportType.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Nothing
+        Me.cboExportType.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboExportType.ContextMenuInt = Nothing
         Me.cboExportType.DisplayMember = ""
         Me.cboExportType.DisplayText = ""
@@ -402,12 +402,12 @@ Partial Class frmAssiExportBirdBase
         Me.txtFileName2.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtFileName2.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtFileName2.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtFileName2.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.FindImage
+        Me.txtFileName2.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtFileName2.ButtonImageUser = Nothing
         Me.txtFileName2.ButtonTabStop = False
         Me.txtFileName2.ButtonToolTip = ""
         Me.txtFileName2.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtFileName2.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Nothing
+        Me.txtFileName2.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtFileName2.ContextMenuInt = Nothing
         Me.txtFileName2.DisplayMember = ""
         Me.txtFileName2.DisplayText = ""
@@ -454,7 +454,7 @@ Partial Class frmAssiExportBirdBase
         Me.txtFileName2.TextColor = System.Drawing.Color.Black
         Me.txtFileName2.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtFileName2.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtFileName2.Type = NORNERIO.Standard.Controls.Eingabe.eType.CharLabelFile
+        Me.txtFileName2.Type = NORNERIO.Standard.Controls.Eingabe.eType.FileOpen
         Me.txtFileName2.Value = ""
         Me.txtFileName2.ValueMember = ""
         Me.txtFileName2.Visible = False
@@ -469,12 +469,12 @@ Partial Class frmAssiExportBirdBase
         Me.txtFileName.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtFileName.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtFileName.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtFileName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.FindImage
+        Me.txtFileName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtFileName.ButtonImageUser = Nothing
         Me.txtFileName.ButtonTabStop = False
         Me.txtFileName.ButtonToolTip = ""
         Me.txtFileName.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtFileName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Nothing
+        Me.txtFileName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtFileName.ContextMenuInt = Nothing
         Me.txtFileName.DisplayMember = ""
         Me.txtFileName.DisplayText = ""
@@ -521,7 +521,7 @@ Partial Class frmAssiExportBirdBase
         Me.txtFileName.TextColor = System.Drawing.Color.Black
         Me.txtFileName.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtFileName.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtFileName.Type = NORNERIO.Standard.Controls.Eingabe.eType.CharLabelFile
+        Me.txtFileName.Type = NORNERIO.Standard.Controls.Eingabe.eType.FileOpen
         Me.txtFileName.Value = ""
         Me.txtFileName.ValueMember = ""
         '

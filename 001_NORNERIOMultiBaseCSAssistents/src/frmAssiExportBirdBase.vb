@@ -93,9 +93,9 @@ Public Class frmAssiExportBirdBase
     ''' </summary>
     Public ReadOnly Property DataSourceModus As eDataSourceMode
         Get
-            If optDataBase.Checked Then Return eDataSourceMode.Datenbank
-            If optNoData.Checked Then Return eDataSourceMode.NichtsAnzeigen
-            Return eDataSourceMode.Filter
+            If optDataBase.Checked Then Return eDataSourceMode.DataBase
+            If optNoData.Checked Then Return eDataSourceMode.EmptyDataBase
+            Return eDataSourceMode.ActiveFilter
         End Get
     End Property
 
@@ -477,7 +477,7 @@ Public Class frmAssiExportBirdBase
     End Sub
     Private Sub WizardControl_Help(ByVal sender As Object, ByVal e As EventArgs) Handles WizardControl.Help
         ' If _App or its System is Nothing, no help is shown.
-        _App?.System?.ShowHelp(eHelpContext.Datenexport)
+        _App?.System?.ShowHelp(eHelpContext.Exportfunktionen)
     End Sub
     ''' <summary>
     ''' The form's own help button leads to the same help topic as the wizard's button.

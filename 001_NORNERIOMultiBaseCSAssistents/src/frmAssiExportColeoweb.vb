@@ -41,7 +41,7 @@ Public Class frmAssiExportColeoweb
             If optDataBase.Checked Then
                 Return clsEnums.eDataSourceMode.DATABASE
             Else
-                Return clsEnums.eDataSourceMode.FILTER
+                Return clsEnums.eDataSourceMode.ActiveFilter
             End If
         End Get
     End Property

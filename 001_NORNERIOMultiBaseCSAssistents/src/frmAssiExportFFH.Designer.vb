@@ -282,12 +282,12 @@ Partial Class frmAssiExportFFH
         Me.txtPersonenkennzeichen.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtPersonenkennzeichen.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtPersonenkennzeichen.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtPersonenkennzeichen.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Dots
+        Me.txtPersonenkennzeichen.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtPersonenkennzeichen.ButtonImageUser = Nothing
         Me.txtPersonenkennzeichen.ButtonTabStop = False
         Me.txtPersonenkennzeichen.ButtonToolTip = ""
         Me.txtPersonenkennzeichen.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtPersonenkennzeichen.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Normal
+        Me.txtPersonenkennzeichen.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtPersonenkennzeichen.ContextMenuInt = Nothing
         Me.txtPersonenkennzeichen.DisplayMember = ""
         Me.txtPersonenkennzeichen.DisplayText = ""
@@ -334,7 +334,7 @@ Partial Class frmAssiExportFFH
         Me.txtPersonenkennzeichen.TextColor = System.Drawing.Color.Black
         Me.txtPersonenkennzeichen.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtPersonenkennzeichen.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtPersonenkennzeichen.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtPersonenkennzeichen.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtPersonenkennzeichen.Value = ""
         Me.txtPersonenkennzeichen.ValueMember = ""
         '
@@ -348,12 +348,12 @@ Partial Class frmAssiExportFFH
         Me.cboBioGeoRegion.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboBioGeoRegion.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboBioGeoRegion.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboBioGeoRegion.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Dots
+        Me.cboBioGeoRegion.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.cboBioGeoRegion.ButtonImageUser = Nothing
         Me.cboBioGeoRegion.ButtonTabStop = False
         Me.cboBioGeoRegion.ButtonToolTip = ""
         Me.cboBioGeoRegion.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboBioGeoRegion.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Normal
+        Me.cboBioGeoRegion.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboBioGeoRegion.ContextMenuInt = Nothing
         Me.cboBioGeoRegion.DisplayMember = ""
         Me.cboBioGeoRegion.DisplayText = ""
@@ -400,7 +400,7 @@ Partial Class frmAssiExportFFH
         Me.cboBioGeoRegion.TextColor = System.Drawing.Color.Black
         Me.cboBioGeoRegion.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboBioGeoRegion.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboBioGeoRegion.Type = NORNERIO.Standard.Controls.Eingabe.eType.List
+        Me.cboBioGeoRegion.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboBioGeoRegion.Value = ""
         Me.cboBioGeoRegion.ValueMember = ""
         '
@@ -549,12 +549,12 @@ Partial Class frmAssiExportFFH
         Me.cboJahr.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboJahr.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboJahr.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Dots
+        Me.cboJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.cboJahr.ButtonImageUser = Nothing
         Me.cboJahr.ButtonTabStop = False
         Me.cboJahr.ButtonToolTip = ""
         Me.cboJahr.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Normal
+        Me.cboJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboJahr.ContextMenuInt = Nothing
         Me.cboJahr.DisplayMember = ""
         Me.cboJahr.DisplayText = ""
@@ -601,7 +601,7 @@ Partial Class frmAssiExportFFH
         Me.cboJahr.TextColor = System.Drawing.Color.Black
         Me.cboJahr.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboJahr.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.List
+        Me.cboJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboJahr.Value = ""
         Me.cboJahr.ValueMember = ""
         '
@@ -705,12 +705,12 @@ Partial Class frmAssiExportFFH
         Me.txtFileName.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtFileName.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtFileName.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtFileName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Dots
+        Me.txtFileName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtFileName.ButtonImageUser = Nothing
         Me.txtFileName.ButtonTabStop = False
         Me.txtFileName.ButtonToolTip = ""
         Me.txtFileName.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtFileName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Normal
+        Me.txtFileName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtFileName.ContextMenuInt = Nothing
         Me.txtFileName.DisplayMember = ""
         Me.txtFileName.DisplayText = ""
@@ -758,7 +758,7 @@ Partial Class frmAssiExportFFH
         Me.txtFileName.TextColor = System.Drawing.Color.Black
         Me.txtFileName.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtFileName.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtFileName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtFileName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtFileName.Value = ""
         Me.txtFileName.ValueMember = ""
         '
@@ -813,12 +813,12 @@ Partial Class frmAssiExportFFH
         Me.txtGrundAbweichung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtGrundAbweichung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtGrundAbweichung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtGrundAbweichung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Dots
+        Me.txtGrundAbweichung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtGrundAbweichung.ButtonImageUser = Nothing
         Me.txtGrundAbweichung.ButtonTabStop = False
         Me.txtGrundAbweichung.ButtonToolTip = ""
         Me.txtGrundAbweichung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtGrundAbweichung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Normal
+        Me.txtGrundAbweichung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtGrundAbweichung.ContextMenuInt = Nothing
         Me.txtGrundAbweichung.DisplayMember = ""
         Me.txtGrundAbweichung.DisplayText = ""
@@ -867,7 +867,7 @@ Partial Class frmAssiExportFFH
         Me.txtGrundAbweichung.TextColor = System.Drawing.Color.Black
         Me.txtGrundAbweichung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtGrundAbweichung.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtGrundAbweichung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtGrundAbweichung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtGrundAbweichung.Value = ""
         Me.txtGrundAbweichung.ValueMember = ""
         '

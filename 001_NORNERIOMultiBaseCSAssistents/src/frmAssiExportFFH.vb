@@ -353,9 +353,9 @@ Public Class frmAssiExportFFH
                     ' Wert is compared with the string '1', and the cast syntax differs per DBMS.
                     ' Keep all three branches in step with the second pass.
                     Select Case _App.Database.DBMS
-                        Case Enums.eDBMS.SQLServer
+                        Case Enums.eDBMS.eSQLServer
                             strSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND CAST(Wert AS VARCHAR(MAX))='1')")
-                        Case Enums.eDBMS.Postgres
+                        Case Enums.eDBMS.ePostGreSQL
                             strSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND to_char(Wert)='1')")
                         Case Else
                             strSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND Wert='1')")
@@ -382,9 +382,9 @@ Public Class frmAssiExportFFH
                     strSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblFFHBewertung WHERE ID_Art=" & CStr(ID_Art) & " AND Jahr BETWEEN " & CStr(_App.NetObjects.Functions.GetFFHDataPeriodStartJahr(Jahr)) & " AND " & CStr(_App.NetObjects.Functions.GetFFHDataPeriodEndJahrByPeriod(Jahr)) & ") OR ")
 
                     Select Case _App.Database.DBMS
-                        Case Enums.eDBMS.SQLServer
+                        Case Enums.eDBMS.eSQLServer
                             strSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND CAST(Wert AS VARCHAR(MAX))='1')")
-                        Case Enums.eDBMS.Postgres
+                        Case Enums.eDBMS.ePostGreSQL
                             strSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND to_char(Wert)='1')")
                         Case Else
                             strSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND Wert='1')")
@@ -457,9 +457,9 @@ Public Class frmAssiExportFFH
                     strSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblFFHLRTBewertung WHERE ID_LRT=" & CStr(ID_LRT) & " AND Jahr BETWEEN " & CStr(_App.NetObjects.Functions.GetFFHDataPeriodStartJahr(Jahr)) & " AND " & CStr(_App.NetObjects.Functions.GetFFHDataPeriodEndJahrByPeriod(Jahr)) & ") OR ")
 
                     Select Case _App.Database.DBMS
-                        Case Enums.eDBMS.SQLServer
+                        Case Enums.eDBMS.eSQLServer
                             strSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND CAST(Wert AS VARCHAR(MAX))='1')")
-                        Case Enums.eDBMS.Postgres
+                        Case Enums.eDBMS.ePostGreSQL
                             strSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND to_char(Wert)='1')")
                         Case Else
                             strSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND Wert='1')")
@@ -486,9 +486,9 @@ Public Class frmAssiExportFFH
                     strSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblFFHBewertung WHERE ID_Art=" & CStr(ID_Art) & " AND Jahr BETWEEN " & CStr(_App.NetObjects.Functions.GetFFHDataPeriodStartJahr(Jahr)) & " AND " & CStr(_App.NetObjects.Functions.GetFFHDataPeriodEndJahrByPeriod(Jahr)) & ") OR ")
 
                     Select Case _App.Database.DBMS
-                        Case Enums.eDBMS.SQLServer
+                        Case Enums.eDBMS.eSQLServer
                             strSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND CAST(Wert AS VARCHAR(MAX))='1')")
-                        Case Enums.eDBMS.Postgres
+                        Case Enums.eDBMS.ePostGreSQL
                             strSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND to_char(Wert)='1')")
                         Case Else
                             strSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND Wert='1')")

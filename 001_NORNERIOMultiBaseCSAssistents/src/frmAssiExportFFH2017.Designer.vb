@@ -249,7 +249,7 @@ Partial Class frmAssiExportFFH2017
         Me.txtSichprobenflaechen.ButtonTabStop = False
         Me.txtSichprobenflaechen.ButtonToolTip = ""
         Me.txtSichprobenflaechen.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtSichprobenflaechen.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.MultipleCheckBoxesWithCheckAll
+        Me.txtSichprobenflaechen.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtSichprobenflaechen.ContextMenuInt = Nothing
         Me.txtSichprobenflaechen.DisplayMember = ""
         Me.txtSichprobenflaechen.DisplayText = ""
@@ -289,7 +289,7 @@ Partial Class frmAssiExportFFH2017
         Me.txtSichprobenflaechen.TextBackColor = System.Drawing.Color.White
         Me.txtSichprobenflaechen.TextColor = System.Drawing.Color.Black
         Me.txtSichprobenflaechen.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtSichprobenflaechen.Type = NORNERIO.Standard.Controls.Eingabe.eType.CouldSelect
+        Me.txtSichprobenflaechen.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtSichprobenflaechen.UseSystemPasswortChar = False
         Me.txtSichprobenflaechen.Value = ""
         Me.txtSichprobenflaechen.ValueMember = ""
@@ -306,7 +306,7 @@ Partial Class frmAssiExportFFH2017
         Me.cboBioGeoRegion.ButtonTabStop = False
         Me.cboBioGeoRegion.ButtonToolTip = ""
         Me.cboBioGeoRegion.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboBioGeoRegion.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.MultipleCheckBoxesWithCheckAll
+        Me.cboBioGeoRegion.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboBioGeoRegion.ContextMenuInt = Nothing
         Me.cboBioGeoRegion.DisplayMember = ""
         Me.cboBioGeoRegion.DisplayText = ""
@@ -346,7 +346,7 @@ Partial Class frmAssiExportFFH2017
         Me.cboBioGeoRegion.TextBackColor = System.Drawing.Color.White
         Me.cboBioGeoRegion.TextColor = System.Drawing.Color.Black
         Me.cboBioGeoRegion.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboBioGeoRegion.Type = NORNERIO.Standard.Controls.Eingabe.eType.OnlyCompleteSelectAllowed
+        Me.cboBioGeoRegion.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.cboBioGeoRegion.UseSystemPasswortChar = False
         Me.cboBioGeoRegion.Value = ""
         Me.cboBioGeoRegion.ValueMember = ""
@@ -421,7 +421,7 @@ Partial Class frmAssiExportFFH2017
         Me.cboJahr.ButtonTabStop = False
         Me.cboJahr.ButtonToolTip = ""
         Me.cboJahr.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.MultipleCheckBoxesWithCheckAll
+        Me.cboJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboJahr.ContextMenuInt = Nothing
         Me.cboJahr.DisplayMember = ""
         Me.cboJahr.DisplayText = ""
@@ -461,7 +461,7 @@ Partial Class frmAssiExportFFH2017
         Me.cboJahr.TextBackColor = System.Drawing.Color.White
         Me.cboJahr.TextColor = System.Drawing.Color.Black
         Me.cboJahr.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.OnlyCompleteSelectAllowed
+        Me.cboJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.cboJahr.UseSystemPasswortChar = False
         Me.cboJahr.Value = ""
         Me.cboJahr.ValueMember = ""
@@ -525,7 +525,7 @@ Partial Class frmAssiExportFFH2017
         Me.txtFileName.ButtonTabStop = False
         Me.txtFileName.ButtonToolTip = ""
         Me.txtFileName.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtFileName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.MultipleCheckBoxesWithCheckAll
+        Me.txtFileName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtFileName.ContextMenuInt = Nothing
         Me.txtFileName.DisplayMember = ""
         Me.txtFileName.DisplayText = ""
@@ -566,7 +566,7 @@ Partial Class frmAssiExportFFH2017
         Me.txtFileName.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtFileName.TextColor = System.Drawing.Color.Black
         Me.txtFileName.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtFileName.Type = NORNERIO.Standard.Controls.Eingabe.eType.CouldSelect
+        Me.txtFileName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtFileName.UseSystemPasswortChar = False
         Me.txtFileName.Value = ""
         Me.txtFileName.ValueMember = ""
@@ -628,7 +628,7 @@ Partial Class frmAssiExportFFH2017
         Me.txtGrundAbweichung.ButtonTabStop = False
         Me.txtGrundAbweichung.ButtonToolTip = ""
         Me.txtGrundAbweichung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtGrundAbweichung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.MultipleCheckBoxesWithCheckAll
+        Me.txtGrundAbweichung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtGrundAbweichung.ContextMenuInt = Nothing
         Me.txtGrundAbweichung.DisplayMember = ""
         Me.txtGrundAbweichung.DisplayText = ""
@@ -670,7 +670,7 @@ Partial Class frmAssiExportFFH2017
         Me.txtGrundAbweichung.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtGrundAbweichung.TextColor = System.Drawing.Color.Black
         Me.txtGrundAbweichung.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtGrundAbweichung.Type = NORNERIO.Standard.Controls.Eingabe.eType.CouldSelect
+        Me.txtGrundAbweichung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtGrundAbweichung.UseSystemPasswortChar = False
         Me.txtGrundAbweichung.Value = ""
         Me.txtGrundAbweichung.ValueMember = ""

@@ -465,7 +465,7 @@ Partial Public Class frmAssiExportHabides
         ' The dialog opens at the path currently in the text box and is set up for saving XML
         ' files.
         sFileName = txtFileName.Value
-        DialogType = Eingabe.eDialogType.FileSave
+        DialogType = Eingabe.eDialogType.SaveFileDialog
         Title = "Habides-XML-Datei exportieren ..."
         FileFilter = "Extensible Markup Language-Datei (*.xml)|*.xml"
         FilterIndex = 1

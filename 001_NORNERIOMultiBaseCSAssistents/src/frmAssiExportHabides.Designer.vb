@@ -200,11 +200,11 @@ Partial Class frmAssiExportHabides
         Me.txtUserName.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtUserName.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtUserName.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtUserName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Fileopen
+        Me.txtUserName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtUserName.ButtonTabStop = False
         Me.txtUserName.ButtonToolTip = ""
         Me.txtUserName.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtUserName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Sorted_ReadOnly
+        Me.txtUserName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtUserName.ContextMenuInt = Nothing
         Me.txtUserName.DisplayMember = ""
         Me.txtUserName.DisplayText = ""
@@ -247,7 +247,7 @@ Partial Class frmAssiExportHabides
         Me.txtUserName.TextColor = System.Drawing.Color.Black
         Me.txtUserName.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtUserName.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtUserName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtUserName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtUserName.Value = ""
         Me.txtUserName.ValueMember = ""
         '
@@ -257,11 +257,11 @@ Partial Class frmAssiExportHabides
         Me.txtReferenz.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtReferenz.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtReferenz.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtReferenz.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Fileopen
+        Me.txtReferenz.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtReferenz.ButtonTabStop = False
         Me.txtReferenz.ButtonToolTip = ""
         Me.txtReferenz.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtReferenz.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Sorted_ReadOnly
+        Me.txtReferenz.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtReferenz.ContextMenuInt = Nothing
         Me.txtReferenz.DisplayMember = ""
         Me.txtReferenz.DisplayText = ""
@@ -304,7 +304,7 @@ Partial Class frmAssiExportHabides
         Me.txtReferenz.TextColor = System.Drawing.Color.Black
         Me.txtReferenz.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtReferenz.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtReferenz.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtReferenz.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtReferenz.Value = ""
         Me.txtReferenz.ValueMember = ""
         '
@@ -314,11 +314,11 @@ Partial Class frmAssiExportHabides
         Me.txtTitle.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtTitle.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtTitle.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtTitle.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Fileopen
+        Me.txtTitle.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtTitle.ButtonTabStop = False
         Me.txtTitle.ButtonToolTip = ""
         Me.txtTitle.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtTitle.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Sorted_ReadOnly
+        Me.txtTitle.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtTitle.ContextMenuInt = Nothing
         Me.txtTitle.DisplayMember = ""
         Me.txtTitle.DisplayText = ""
@@ -361,7 +361,7 @@ Partial Class frmAssiExportHabides
         Me.txtTitle.TextColor = System.Drawing.Color.Black
         Me.txtTitle.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtTitle.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtTitle.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtTitle.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtTitle.Value = ""
         Me.txtTitle.ValueMember = ""
         '
@@ -400,11 +400,11 @@ Partial Class frmAssiExportHabides
         Me.txtFileName.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtFileName.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtFileName.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtFileName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Fileopen
+        Me.txtFileName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtFileName.ButtonTabStop = False
         Me.txtFileName.ButtonToolTip = ""
         Me.txtFileName.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtFileName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Sorted_ReadOnly
+        Me.txtFileName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtFileName.ContextMenuInt = Nothing
         Me.txtFileName.DisplayMember = ""
         Me.txtFileName.DisplayText = ""
@@ -447,7 +447,7 @@ Partial Class frmAssiExportHabides
         Me.txtFileName.TextColor = System.Drawing.Color.Black
         Me.txtFileName.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtFileName.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtFileName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtFileName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtFileName.Value = ""
         Me.txtFileName.ValueMember = ""
         '
@@ -835,11 +835,11 @@ Partial Class frmAssiExportHabides
         Me.txtCountLicensedOtherNumber.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtCountLicensedOtherNumber.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtCountLicensedOtherNumber.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtCountLicensedOtherNumber.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Fileopen
+        Me.txtCountLicensedOtherNumber.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtCountLicensedOtherNumber.ButtonTabStop = False
         Me.txtCountLicensedOtherNumber.ButtonToolTip = ""
         Me.txtCountLicensedOtherNumber.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtCountLicensedOtherNumber.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Sorted_ReadOnly
+        Me.txtCountLicensedOtherNumber.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtCountLicensedOtherNumber.ContextMenuInt = Nothing
         Me.txtCountLicensedOtherNumber.DisplayMember = ""
         Me.txtCountLicensedOtherNumber.DisplayText = ""
@@ -882,7 +882,7 @@ Partial Class frmAssiExportHabides
         Me.txtCountLicensedOtherNumber.TextColor = System.Drawing.Color.Black
         Me.txtCountLicensedOtherNumber.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtCountLicensedOtherNumber.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtCountLicensedOtherNumber.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtCountLicensedOtherNumber.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtCountLicensedOtherNumber.Value = ""
         Me.txtCountLicensedOtherNumber.ValueMember = ""
         '
@@ -892,11 +892,11 @@ Partial Class frmAssiExportHabides
         Me.txtCountLicensedOtherType.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtCountLicensedOtherType.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtCountLicensedOtherType.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtCountLicensedOtherType.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Fileopen
+        Me.txtCountLicensedOtherType.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtCountLicensedOtherType.ButtonTabStop = False
         Me.txtCountLicensedOtherType.ButtonToolTip = ""
         Me.txtCountLicensedOtherType.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtCountLicensedOtherType.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Sorted_ReadOnly
+        Me.txtCountLicensedOtherType.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtCountLicensedOtherType.ContextMenuInt = Nothing
         Me.txtCountLicensedOtherType.DisplayMember = ""
         Me.txtCountLicensedOtherType.DisplayText = ""
@@ -939,7 +939,7 @@ Partial Class frmAssiExportHabides
         Me.txtCountLicensedOtherType.TextColor = System.Drawing.Color.Black
         Me.txtCountLicensedOtherType.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtCountLicensedOtherType.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtCountLicensedOtherType.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtCountLicensedOtherType.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtCountLicensedOtherType.Value = ""
         Me.txtCountLicensedOtherType.ValueMember = ""
         '
@@ -949,11 +949,11 @@ Partial Class frmAssiExportHabides
         Me.txtCountLicensedNests.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtCountLicensedNests.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtCountLicensedNests.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtCountLicensedNests.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Fileopen
+        Me.txtCountLicensedNests.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtCountLicensedNests.ButtonTabStop = False
         Me.txtCountLicensedNests.ButtonToolTip = ""
         Me.txtCountLicensedNests.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtCountLicensedNests.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Sorted_ReadOnly
+        Me.txtCountLicensedNests.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtCountLicensedNests.ContextMenuInt = Nothing
         Me.txtCountLicensedNests.DisplayMember = ""
         Me.txtCountLicensedNests.DisplayText = ""
@@ -996,7 +996,7 @@ Partial Class frmAssiExportHabides
         Me.txtCountLicensedNests.TextColor = System.Drawing.Color.Black
         Me.txtCountLicensedNests.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtCountLicensedNests.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtCountLicensedNests.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtCountLicensedNests.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtCountLicensedNests.Value = ""
         Me.txtCountLicensedNests.ValueMember = ""
         '
@@ -1006,11 +1006,11 @@ Partial Class frmAssiExportHabides
         Me.txtCountLicensedResting.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtCountLicensedResting.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtCountLicensedResting.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtCountLicensedResting.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Fileopen
+        Me.txtCountLicensedResting.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtCountLicensedResting.ButtonTabStop = False
         Me.txtCountLicensedResting.ButtonToolTip = ""
         Me.txtCountLicensedResting.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtCountLicensedResting.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Sorted_ReadOnly
+        Me.txtCountLicensedResting.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtCountLicensedResting.ContextMenuInt = Nothing
         Me.txtCountLicensedResting.DisplayMember = ""
         Me.txtCountLicensedResting.DisplayText = ""
@@ -1053,7 +1053,7 @@ Partial Class frmAssiExportHabides
         Me.txtCountLicensedResting.TextColor = System.Drawing.Color.Black
         Me.txtCountLicensedResting.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtCountLicensedResting.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtCountLicensedResting.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtCountLicensedResting.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtCountLicensedResting.Value = ""
         Me.txtCountLicensedResting.ValueMember = ""
         '
@@ -1063,11 +1063,11 @@ Partial Class frmAssiExportHabides
         Me.txtCountLicensedBreeding.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtCountLicensedBreeding.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtCountLicensedBreeding.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtCountLicensedBreeding.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Fileopen
+        Me.txtCountLicensedBreeding.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtCountLicensedBreeding.ButtonTabStop = False
         Me.txtCountLicensedBreeding.ButtonToolTip = ""
         Me.txtCountLicensedBreeding.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtCountLicensedBreeding.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Sorted_ReadOnly
+        Me.txtCountLicensedBreeding.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtCountLicensedBreeding.ContextMenuInt = Nothing
         Me.txtCountLicensedBreeding.DisplayMember = ""
         Me.txtCountLicensedBreeding.DisplayText = ""
@@ -1110,7 +1110,7 @@ Partial Class frmAssiExportHabides
         Me.txtCountLicensedBreeding.TextColor = System.Drawing.Color.Black
         Me.txtCountLicensedBreeding.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtCountLicensedBreeding.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtCountLicensedBreeding.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtCountLicensedBreeding.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtCountLicensedBreeding.Value = ""
         Me.txtCountLicensedBreeding.ValueMember = ""
         '
@@ -1120,11 +1120,11 @@ Partial Class frmAssiExportHabides
         Me.txtCountLicensedEggs.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtCountLicensedEggs.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtCountLicensedEggs.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtCountLicensedEggs.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Fileopen
+        Me.txtCountLicensedEggs.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtCountLicensedEggs.ButtonTabStop = False
         Me.txtCountLicensedEggs.ButtonToolTip = ""
         Me.txtCountLicensedEggs.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtCountLicensedEggs.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Sorted_ReadOnly
+        Me.txtCountLicensedEggs.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtCountLicensedEggs.ContextMenuInt = Nothing
         Me.txtCountLicensedEggs.DisplayMember = ""
         Me.txtCountLicensedEggs.DisplayText = ""
@@ -1167,7 +1167,7 @@ Partial Class frmAssiExportHabides
         Me.txtCountLicensedEggs.TextColor = System.Drawing.Color.Black
         Me.txtCountLicensedEggs.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtCountLicensedEggs.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtCountLicensedEggs.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtCountLicensedEggs.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtCountLicensedEggs.Value = ""
         Me.txtCountLicensedEggs.ValueMember = ""
         '
@@ -1177,11 +1177,11 @@ Partial Class frmAssiExportHabides
         Me.txtCountLicensedIndividuals.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtCountLicensedIndividuals.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtCountLicensedIndividuals.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtCountLicensedIndividuals.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Fileopen
+        Me.txtCountLicensedIndividuals.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtCountLicensedIndividuals.ButtonTabStop = False
         Me.txtCountLicensedIndividuals.ButtonToolTip = ""
         Me.txtCountLicensedIndividuals.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtCountLicensedIndividuals.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Sorted_ReadOnly
+        Me.txtCountLicensedIndividuals.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtCountLicensedIndividuals.ContextMenuInt = Nothing
         Me.txtCountLicensedIndividuals.DisplayMember = ""
         Me.txtCountLicensedIndividuals.DisplayText = ""
@@ -1224,7 +1224,7 @@ Partial Class frmAssiExportHabides
         Me.txtCountLicensedIndividuals.TextColor = System.Drawing.Color.Black
         Me.txtCountLicensedIndividuals.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtCountLicensedIndividuals.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtCountLicensedIndividuals.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtCountLicensedIndividuals.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtCountLicensedIndividuals.Value = ""
         Me.txtCountLicensedIndividuals.ValueMember = ""
         '
@@ -1277,11 +1277,11 @@ Partial Class frmAssiExportHabides
         Me.txtCountTakenOtherNumber.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtCountTakenOtherNumber.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtCountTakenOtherNumber.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtCountTakenOtherNumber.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Fileopen
+        Me.txtCountTakenOtherNumber.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtCountTakenOtherNumber.ButtonTabStop = False
         Me.txtCountTakenOtherNumber.ButtonToolTip = ""
         Me.txtCountTakenOtherNumber.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtCountTakenOtherNumber.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Sorted_ReadOnly
+        Me.txtCountTakenOtherNumber.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtCountTakenOtherNumber.ContextMenuInt = Nothing
         Me.txtCountTakenOtherNumber.DisplayMember = ""
         Me.txtCountTakenOtherNumber.DisplayText = ""
@@ -1324,7 +1324,7 @@ Partial Class frmAssiExportHabides
         Me.txtCountTakenOtherNumber.TextColor = System.Drawing.Color.Black
         Me.txtCountTakenOtherNumber.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtCountTakenOtherNumber.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtCountTakenOtherNumber.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtCountTakenOtherNumber.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtCountTakenOtherNumber.Value = ""
         Me.txtCountTakenOtherNumber.ValueMember = ""
         '
@@ -1334,11 +1334,11 @@ Partial Class frmAssiExportHabides
         Me.txtCountTakenOtherType.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtCountTakenOtherType.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtCountTakenOtherType.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtCountTakenOtherType.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Fileopen
+        Me.txtCountTakenOtherType.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtCountTakenOtherType.ButtonTabStop = False
         Me.txtCountTakenOtherType.ButtonToolTip = ""
         Me.txtCountTakenOtherType.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtCountTakenOtherType.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Sorted_ReadOnly
+        Me.txtCountTakenOtherType.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtCountTakenOtherType.ContextMenuInt = Nothing
         Me.txtCountTakenOtherType.DisplayMember = ""
         Me.txtCountTakenOtherType.DisplayText = ""
@@ -1381,7 +1381,7 @@ Partial Class frmAssiExportHabides
         Me.txtCountTakenOtherType.TextColor = System.Drawing.Color.Black
         Me.txtCountTakenOtherType.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtCountTakenOtherType.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtCountTakenOtherType.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtCountTakenOtherType.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtCountTakenOtherType.Value = ""
         Me.txtCountTakenOtherType.ValueMember = ""
         '
@@ -1391,11 +1391,11 @@ Partial Class frmAssiExportHabides
         Me.txtCountTakenNests.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtCountTakenNests.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtCountTakenNests.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtCountTakenNests.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Fileopen
+        Me.txtCountTakenNests.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtCountTakenNests.ButtonTabStop = False
         Me.txtCountTakenNests.ButtonToolTip = ""
         Me.txtCountTakenNests.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtCountTakenNests.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Sorted_ReadOnly
+        Me.txtCountTakenNests.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtCountTakenNests.ContextMenuInt = Nothing
         Me.txtCountTakenNests.DisplayMember = ""
         Me.txtCountTakenNests.DisplayText = ""
@@ -1438,7 +1438,7 @@ Partial Class frmAssiExportHabides
         Me.txtCountTakenNests.TextColor = System.Drawing.Color.Black
         Me.txtCountTakenNests.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtCountTakenNests.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtCountTakenNests.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtCountTakenNests.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtCountTakenNests.Value = ""
         Me.txtCountTakenNests.ValueMember = ""
         '
@@ -1448,11 +1448,11 @@ Partial Class frmAssiExportHabides
         Me.txtCountTakenResting.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtCountTakenResting.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtCountTakenResting.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtCountTakenResting.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Fileopen
+        Me.txtCountTakenResting.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtCountTakenResting.ButtonTabStop = False
         Me.txtCountTakenResting.ButtonToolTip = ""
         Me.txtCountTakenResting.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtCountTakenResting.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Sorted_ReadOnly
+        Me.txtCountTakenResting.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtCountTakenResting.ContextMenuInt = Nothing
         Me.txtCountTakenResting.DisplayMember = ""
         Me.txtCountTakenResting.DisplayText = ""
@@ -1495,7 +1495,7 @@ Partial Class frmAssiExportHabides
         Me.txtCountTakenResting.TextColor = System.Drawing.Color.Black
         Me.txtCountTakenResting.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtCountTakenResting.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtCountTakenResting.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtCountTakenResting.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtCountTakenResting.Value = ""
         Me.txtCountTakenResting.ValueMember = ""
         '
@@ -1505,11 +1505,11 @@ Partial Class frmAssiExportHabides
         Me.txtCountTakenBreeding.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtCountTakenBreeding.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtCountTakenBreeding.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtCountTakenBreeding.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Fileopen
+        Me.txtCountTakenBreeding.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtCountTakenBreeding.ButtonTabStop = False
         Me.txtCountTakenBreeding.ButtonToolTip = ""
         Me.txtCountTakenBreeding.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtCountTakenBreeding.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Sorted_ReadOnly
+        Me.txtCountTakenBreeding.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtCountTakenBreeding.ContextMenuInt = Nothing
         Me.txtCountTakenBreeding.DisplayMember = ""
         Me.txtCountTakenBreeding.DisplayText = ""
@@ -1552,7 +1552,7 @@ Partial Class frmAssiExportHabides
         Me.txtCountTakenBreeding.TextColor = System.Drawing.Color.Black
         Me.txtCountTakenBreeding.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtCountTakenBreeding.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtCountTakenBreeding.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtCountTakenBreeding.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtCountTakenBreeding.Value = ""
         Me.txtCountTakenBreeding.ValueMember = ""
         '
@@ -1562,11 +1562,11 @@ Partial Class frmAssiExportHabides
         Me.txtCountTakenEggs.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtCountTakenEggs.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtCountTakenEggs.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtCountTakenEggs.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Fileopen
+        Me.txtCountTakenEggs.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtCountTakenEggs.ButtonTabStop = False
         Me.txtCountTakenEggs.ButtonToolTip = ""
         Me.txtCountTakenEggs.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtCountTakenEggs.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Sorted_ReadOnly
+        Me.txtCountTakenEggs.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtCountTakenEggs.ContextMenuInt = Nothing
         Me.txtCountTakenEggs.DisplayMember = ""
         Me.txtCountTakenEggs.DisplayText = ""
@@ -1609,7 +1609,7 @@ Partial Class frmAssiExportHabides
         Me.txtCountTakenEggs.TextColor = System.Drawing.Color.Black
         Me.txtCountTakenEggs.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtCountTakenEggs.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtCountTakenEggs.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtCountTakenEggs.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtCountTakenEggs.Value = ""
         Me.txtCountTakenEggs.ValueMember = ""
         '
@@ -1619,11 +1619,11 @@ Partial Class frmAssiExportHabides
         Me.txtCountTakenIndividuals.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtCountTakenIndividuals.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtCountTakenIndividuals.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtCountTakenIndividuals.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Fileopen
+        Me.txtCountTakenIndividuals.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtCountTakenIndividuals.ButtonTabStop = False
         Me.txtCountTakenIndividuals.ButtonToolTip = ""
         Me.txtCountTakenIndividuals.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtCountTakenIndividuals.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Sorted_ReadOnly
+        Me.txtCountTakenIndividuals.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtCountTakenIndividuals.ContextMenuInt = Nothing
         Me.txtCountTakenIndividuals.DisplayMember = ""
         Me.txtCountTakenIndividuals.DisplayText = ""
@@ -1666,7 +1666,7 @@ Partial Class frmAssiExportHabides
         Me.txtCountTakenIndividuals.TextColor = System.Drawing.Color.Black
         Me.txtCountTakenIndividuals.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtCountTakenIndividuals.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtCountTakenIndividuals.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtCountTakenIndividuals.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtCountTakenIndividuals.Value = ""
         Me.txtCountTakenIndividuals.ValueMember = ""
         '
@@ -1716,11 +1716,11 @@ Partial Class frmAssiExportHabides
         Me.txtCountPopulationOtherNumber.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtCountPopulationOtherNumber.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtCountPopulationOtherNumber.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtCountPopulationOtherNumber.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Fileopen
+        Me.txtCountPopulationOtherNumber.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtCountPopulationOtherNumber.ButtonTabStop = False
         Me.txtCountPopulationOtherNumber.ButtonToolTip = ""
         Me.txtCountPopulationOtherNumber.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtCountPopulationOtherNumber.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Sorted_ReadOnly
+        Me.txtCountPopulationOtherNumber.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtCountPopulationOtherNumber.ContextMenuInt = Nothing
         Me.txtCountPopulationOtherNumber.DisplayMember = ""
         Me.txtCountPopulationOtherNumber.DisplayText = ""
@@ -1763,7 +1763,7 @@ Partial Class frmAssiExportHabides
         Me.txtCountPopulationOtherNumber.TextColor = System.Drawing.Color.Black
         Me.txtCountPopulationOtherNumber.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtCountPopulationOtherNumber.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtCountPopulationOtherNumber.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtCountPopulationOtherNumber.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtCountPopulationOtherNumber.Value = ""
         Me.txtCountPopulationOtherNumber.ValueMember = ""
         '
@@ -1773,11 +1773,11 @@ Partial Class frmAssiExportHabides
         Me.txtCountPopulationOtherType.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtCountPopulationOtherType.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtCountPopulationOtherType.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtCountPopulationOtherType.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Fileopen
+        Me.txtCountPopulationOtherType.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtCountPopulationOtherType.ButtonTabStop = False
         Me.txtCountPopulationOtherType.ButtonToolTip = ""
         Me.txtCountPopulationOtherType.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtCountPopulationOtherType.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Sorted_ReadOnly
+        Me.txtCountPopulationOtherType.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtCountPopulationOtherType.ContextMenuInt = Nothing
         Me.txtCountPopulationOtherType.DisplayMember = ""
         Me.txtCountPopulationOtherType.DisplayText = ""
@@ -1820,7 +1820,7 @@ Partial Class frmAssiExportHabides
         Me.txtCountPopulationOtherType.TextColor = System.Drawing.Color.Black
         Me.txtCountPopulationOtherType.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtCountPopulationOtherType.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtCountPopulationOtherType.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtCountPopulationOtherType.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtCountPopulationOtherType.Value = ""
         Me.txtCountPopulationOtherType.ValueMember = ""
         '
@@ -1830,11 +1830,11 @@ Partial Class frmAssiExportHabides
         Me.txtCountPopulationBreedingPairs.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtCountPopulationBreedingPairs.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtCountPopulationBreedingPairs.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtCountPopulationBreedingPairs.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Fileopen
+        Me.txtCountPopulationBreedingPairs.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtCountPopulationBreedingPairs.ButtonTabStop = False
         Me.txtCountPopulationBreedingPairs.ButtonToolTip = ""
         Me.txtCountPopulationBreedingPairs.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtCountPopulationBreedingPairs.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Sorted_ReadOnly
+        Me.txtCountPopulationBreedingPairs.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtCountPopulationBreedingPairs.ContextMenuInt = Nothing
         Me.txtCountPopulationBreedingPairs.DisplayMember = ""
         Me.txtCountPopulationBreedingPairs.DisplayText = ""
@@ -1877,7 +1877,7 @@ Partial Class frmAssiExportHabides
         Me.txtCountPopulationBreedingPairs.TextColor = System.Drawing.Color.Black
         Me.txtCountPopulationBreedingPairs.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtCountPopulationBreedingPairs.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtCountPopulationBreedingPairs.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtCountPopulationBreedingPairs.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtCountPopulationBreedingPairs.Value = ""
         Me.txtCountPopulationBreedingPairs.ValueMember = ""
         '
@@ -1887,11 +1887,11 @@ Partial Class frmAssiExportHabides
         Me.txtCountPopulationIndividuals.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtCountPopulationIndividuals.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtCountPopulationIndividuals.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtCountPopulationIndividuals.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Fileopen
+        Me.txtCountPopulationIndividuals.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtCountPopulationIndividuals.ButtonTabStop = False
         Me.txtCountPopulationIndividuals.ButtonToolTip = ""
         Me.txtCountPopulationIndividuals.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtCountPopulationIndividuals.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Sorted_ReadOnly
+        Me.txtCountPopulationIndividuals.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtCountPopulationIndividuals.ContextMenuInt = Nothing
         Me.txtCountPopulationIndividuals.DisplayMember = ""
         Me.txtCountPopulationIndividuals.DisplayText = ""
@@ -1934,7 +1934,7 @@ Partial Class frmAssiExportHabides
         Me.txtCountPopulationIndividuals.TextColor = System.Drawing.Color.Black
         Me.txtCountPopulationIndividuals.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtCountPopulationIndividuals.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtCountPopulationIndividuals.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtCountPopulationIndividuals.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtCountPopulationIndividuals.Value = ""
         Me.txtCountPopulationIndividuals.ValueMember = ""
         '
@@ -1982,11 +1982,11 @@ Partial Class frmAssiExportHabides
         Me.txtNumberOfLicenses.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtNumberOfLicenses.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtNumberOfLicenses.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtNumberOfLicenses.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Fileopen
+        Me.txtNumberOfLicenses.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtNumberOfLicenses.ButtonTabStop = False
         Me.txtNumberOfLicenses.ButtonToolTip = ""
         Me.txtNumberOfLicenses.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtNumberOfLicenses.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Sorted_ReadOnly
+        Me.txtNumberOfLicenses.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtNumberOfLicenses.ContextMenuInt = Nothing
         Me.txtNumberOfLicenses.DisplayMember = ""
         Me.txtNumberOfLicenses.DisplayText = ""
@@ -2029,7 +2029,7 @@ Partial Class frmAssiExportHabides
         Me.txtNumberOfLicenses.TextColor = System.Drawing.Color.Black
         Me.txtNumberOfLicenses.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtNumberOfLicenses.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtNumberOfLicenses.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtNumberOfLicenses.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtNumberOfLicenses.Value = ""
         Me.txtNumberOfLicenses.ValueMember = ""
         '
@@ -2039,11 +2039,11 @@ Partial Class frmAssiExportHabides
         Me.txtLicensingAuthority.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtLicensingAuthority.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtLicensingAuthority.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtLicensingAuthority.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Fileopen
+        Me.txtLicensingAuthority.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtLicensingAuthority.ButtonTabStop = False
         Me.txtLicensingAuthority.ButtonToolTip = ""
         Me.txtLicensingAuthority.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtLicensingAuthority.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Sorted_ReadOnly
+        Me.txtLicensingAuthority.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtLicensingAuthority.ContextMenuInt = Nothing
         Me.txtLicensingAuthority.DisplayMember = ""
         Me.txtLicensingAuthority.DisplayText = ""
@@ -2086,7 +2086,7 @@ Partial Class frmAssiExportHabides
         Me.txtLicensingAuthority.TextColor = System.Drawing.Color.Black
         Me.txtLicensingAuthority.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtLicensingAuthority.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtLicensingAuthority.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtLicensingAuthority.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtLicensingAuthority.Value = ""
         Me.txtLicensingAuthority.ValueMember = ""
         '
@@ -2133,11 +2133,11 @@ Partial Class frmAssiExportHabides
         Me.txtAlternatives.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAlternatives.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAlternatives.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAlternatives.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Fileopen
+        Me.txtAlternatives.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtAlternatives.ButtonTabStop = False
         Me.txtAlternatives.ButtonToolTip = ""
         Me.txtAlternatives.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAlternatives.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Sorted_ReadOnly
+        Me.txtAlternatives.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtAlternatives.ContextMenuInt = Nothing
         Me.txtAlternatives.DisplayMember = ""
         Me.txtAlternatives.DisplayText = ""
@@ -2180,7 +2180,7 @@ Partial Class frmAssiExportHabides
         Me.txtAlternatives.TextColor = System.Drawing.Color.Black
         Me.txtAlternatives.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAlternatives.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtAlternatives.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtAlternatives.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAlternatives.Value = ""
         Me.txtAlternatives.ValueMember = ""
         '

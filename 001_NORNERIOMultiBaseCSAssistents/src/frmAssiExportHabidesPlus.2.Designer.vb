@@ -39,7 +39,7 @@ Partial Class frmAssiExportHabidesPlus
         Me.txtUserID.TextColor = System.Drawing.Color.Black
         Me.txtUserID.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtUserID.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtUserID.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtUserID.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtUserID.Value = ""
         Me.txtUserID.ValueMember = ""
         '
@@ -53,12 +53,12 @@ Partial Class frmAssiExportHabidesPlus
         Me.txtReferenznummerUser.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtReferenznummerUser.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtReferenznummerUser.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtReferenznummerUser.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Edit
+        Me.txtReferenznummerUser.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtReferenznummerUser.ButtonImageUser = Nothing
         Me.txtReferenznummerUser.ButtonTabStop = False
         Me.txtReferenznummerUser.ButtonToolTip = ""
         Me.txtReferenznummerUser.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtReferenznummerUser.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Allways
+        Me.txtReferenznummerUser.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtReferenznummerUser.ContextMenuInt = Nothing
         Me.txtReferenznummerUser.DisplayMember = ""
         Me.txtReferenznummerUser.DisplayText = ""
@@ -105,7 +105,7 @@ Partial Class frmAssiExportHabidesPlus
         Me.txtReferenznummerUser.TextColor = System.Drawing.Color.Black
         Me.txtReferenznummerUser.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtReferenznummerUser.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtReferenznummerUser.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtReferenznummerUser.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtReferenznummerUser.Value = ""
         Me.txtReferenznummerUser.ValueMember = ""
         '
@@ -119,12 +119,12 @@ Partial Class frmAssiExportHabidesPlus
         Me.txtReferenznummer.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtReferenznummer.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtReferenznummer.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtReferenznummer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Edit
+        Me.txtReferenznummer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtReferenznummer.ButtonImageUser = Nothing
         Me.txtReferenznummer.ButtonTabStop = False
         Me.txtReferenznummer.ButtonToolTip = ""
         Me.txtReferenznummer.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtReferenznummer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Allways
+        Me.txtReferenznummer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtReferenznummer.ContextMenuInt = Nothing
         Me.txtReferenznummer.DisplayMember = ""
         Me.txtReferenznummer.DisplayText = ""
@@ -171,7 +171,7 @@ Partial Class frmAssiExportHabidesPlus
         Me.txtReferenznummer.TextColor = System.Drawing.Color.Black
         Me.txtReferenznummer.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtReferenznummer.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtReferenznummer.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtReferenznummer.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtReferenznummer.Value = ""
         Me.txtReferenznummer.ValueMember = ""
         '
@@ -680,12 +680,12 @@ Partial Class frmAssiExportHabidesPlus
         Me.txtGeringeBegrenzteAnzahl.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtGeringeBegrenzteAnzahl.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtGeringeBegrenzteAnzahl.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtGeringeBegrenzteAnzahl.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Edit
+        Me.txtGeringeBegrenzteAnzahl.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtGeringeBegrenzteAnzahl.ButtonImageUser = Nothing
         Me.txtGeringeBegrenzteAnzahl.ButtonTabStop = False
         Me.txtGeringeBegrenzteAnzahl.ButtonToolTip = ""
         Me.txtGeringeBegrenzteAnzahl.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtGeringeBegrenzteAnzahl.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Allways
+        Me.txtGeringeBegrenzteAnzahl.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtGeringeBegrenzteAnzahl.ContextMenuInt = Nothing
         Me.txtGeringeBegrenzteAnzahl.DisplayMember = ""
         Me.txtGeringeBegrenzteAnzahl.DisplayText = ""
@@ -733,7 +733,7 @@ Partial Class frmAssiExportHabidesPlus
         Me.txtGeringeBegrenzteAnzahl.TextColor = System.Drawing.Color.Black
         Me.txtGeringeBegrenzteAnzahl.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtGeringeBegrenzteAnzahl.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtGeringeBegrenzteAnzahl.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtGeringeBegrenzteAnzahl.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtGeringeBegrenzteAnzahl.Value = ""
         Me.txtGeringeBegrenzteAnzahl.ValueMember = ""
         '
@@ -753,12 +753,12 @@ Partial Class frmAssiExportHabidesPlus
         Me.txtAnwendungSelektiv.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnwendungSelektiv.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnwendungSelektiv.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnwendungSelektiv.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Edit
+        Me.txtAnwendungSelektiv.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtAnwendungSelektiv.ButtonImageUser = Nothing
         Me.txtAnwendungSelektiv.ButtonTabStop = False
         Me.txtAnwendungSelektiv.ButtonToolTip = ""
         Me.txtAnwendungSelektiv.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnwendungSelektiv.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Allways
+        Me.txtAnwendungSelektiv.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnwendungSelektiv.ContextMenuInt = Nothing
         Me.txtAnwendungSelektiv.DisplayMember = ""
         Me.txtAnwendungSelektiv.DisplayText = ""
@@ -806,7 +806,7 @@ Partial Class frmAssiExportHabidesPlus
         Me.txtAnwendungSelektiv.TextColor = System.Drawing.Color.Black
         Me.txtAnwendungSelektiv.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnwendungSelektiv.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnwendungSelektiv.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtAnwendungSelektiv.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnwendungSelektiv.Value = ""
         Me.txtAnwendungSelektiv.ValueMember = ""
         '
@@ -818,12 +818,12 @@ Partial Class frmAssiExportHabidesPlus
         Me.txtUeberwachteBedingungen.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtUeberwachteBedingungen.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtUeberwachteBedingungen.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtUeberwachteBedingungen.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Edit
+        Me.txtUeberwachteBedingungen.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtUeberwachteBedingungen.ButtonImageUser = Nothing
         Me.txtUeberwachteBedingungen.ButtonTabStop = False
         Me.txtUeberwachteBedingungen.ButtonToolTip = ""
         Me.txtUeberwachteBedingungen.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtUeberwachteBedingungen.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Allways
+        Me.txtUeberwachteBedingungen.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtUeberwachteBedingungen.ContextMenuInt = Nothing
         Me.txtUeberwachteBedingungen.DisplayMember = ""
         Me.txtUeberwachteBedingungen.DisplayText = ""
@@ -871,7 +871,7 @@ Partial Class frmAssiExportHabidesPlus
         Me.txtUeberwachteBedingungen.TextColor = System.Drawing.Color.Black
         Me.txtUeberwachteBedingungen.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtUeberwachteBedingungen.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtUeberwachteBedingungen.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtUeberwachteBedingungen.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtUeberwachteBedingungen.Value = ""
         Me.txtUeberwachteBedingungen.ValueMember = ""
         '

@@ -334,7 +334,7 @@ Partial Class frmAssiExportHabidesPlus
         Me.txtAnzahlMaxAndere.ButtonTabStop = False
         Me.txtAnzahlMaxAndere.ButtonToolTip = ""
         Me.txtAnzahlMaxAndere.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahlMaxAndere.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Write
+        Me.txtAnzahlMaxAndere.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahlMaxAndere.ContextMenuInt = Nothing
         Me.txtAnzahlMaxAndere.DisplayMember = ""
         Me.txtAnzahlMaxAndere.DisplayText = ""
@@ -381,7 +381,7 @@ Partial Class frmAssiExportHabidesPlus
         Me.txtAnzahlMaxAndere.TextColor = System.Drawing.Color.Black
         Me.txtAnzahlMaxAndere.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahlMaxAndere.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahlMaxAndere.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtAnzahlMaxAndere.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahlMaxAndere.Value = ""
         Me.txtAnzahlMaxAndere.ValueMember = ""
         Me.txtAnzahlMaxRastplaetze.AccessibleName = "Rastplätze"
@@ -397,7 +397,7 @@ Partial Class frmAssiExportHabidesPlus
         Me.txtAnzahlMaxRastplaetze.ButtonTabStop = False
         Me.txtAnzahlMaxRastplaetze.ButtonToolTip = ""
         Me.txtAnzahlMaxRastplaetze.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahlMaxRastplaetze.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Write
+        Me.txtAnzahlMaxRastplaetze.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahlMaxRastplaetze.ContextMenuInt = Nothing
         Me.txtAnzahlMaxRastplaetze.DisplayMember = ""
         Me.txtAnzahlMaxRastplaetze.DisplayText = ""
@@ -444,7 +444,7 @@ Partial Class frmAssiExportHabidesPlus
         Me.txtAnzahlMaxRastplaetze.TextColor = System.Drawing.Color.Black
         Me.txtAnzahlMaxRastplaetze.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahlMaxRastplaetze.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahlMaxRastplaetze.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtAnzahlMaxRastplaetze.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahlMaxRastplaetze.Value = ""
         Me.txtAnzahlMaxRastplaetze.ValueMember = ""
         Me.txtAnzahlMaxBrutstaetten.AccessibleName = "Brutstätten"
@@ -460,7 +460,7 @@ Partial Class frmAssiExportHabidesPlus
         Me.txtAnzahlMaxBrutstaetten.ButtonTabStop = False
         Me.txtAnzahlMaxBrutstaetten.ButtonToolTip = ""
         Me.txtAnzahlMaxBrutstaetten.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahlMaxBrutstaetten.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Write
+        Me.txtAnzahlMaxBrutstaetten.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahlMaxBrutstaetten.ContextMenuInt = Nothing
         Me.txtAnzahlMaxBrutstaetten.DisplayMember = ""
         Me.txtAnzahlMaxBrutstaetten.DisplayText = ""
@@ -507,7 +507,7 @@ Partial Class frmAssiExportHabidesPlus
         Me.txtAnzahlMaxBrutstaetten.TextColor = System.Drawing.Color.Black
         Me.txtAnzahlMaxBrutstaetten.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahlMaxBrutstaetten.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahlMaxBrutstaetten.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtAnzahlMaxBrutstaetten.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahlMaxBrutstaetten.Value = ""
         Me.txtAnzahlMaxBrutstaetten.ValueMember = ""
         Me.txtAnzahlMaxNester.AccessibleName = "Nester"
@@ -523,7 +523,7 @@ Partial Class frmAssiExportHabidesPlus
         Me.txtAnzahlMaxNester.ButtonTabStop = False
         Me.txtAnzahlMaxNester.ButtonToolTip = ""
         Me.txtAnzahlMaxNester.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahlMaxNester.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Write
+        Me.txtAnzahlMaxNester.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahlMaxNester.ContextMenuInt = Nothing
         Me.txtAnzahlMaxNester.DisplayMember = ""
         Me.txtAnzahlMaxNester.DisplayText = ""
@@ -570,7 +570,7 @@ Partial Class frmAssiExportHabidesPlus
         Me.txtAnzahlMaxNester.TextColor = System.Drawing.Color.Black
         Me.txtAnzahlMaxNester.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahlMaxNester.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahlMaxNester.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtAnzahlMaxNester.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahlMaxNester.Value = ""
         Me.txtAnzahlMaxNester.ValueMember = ""
         Me.txtAnzahlMaxEier.AccessibleName = "Eier"
@@ -586,7 +586,7 @@ Partial Class frmAssiExportHabidesPlus
         Me.txtAnzahlMaxEier.ButtonTabStop = False
         Me.txtAnzahlMaxEier.ButtonToolTip = ""
         Me.txtAnzahlMaxEier.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahlMaxEier.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Write
+        Me.txtAnzahlMaxEier.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahlMaxEier.ContextMenuInt = Nothing
         Me.txtAnzahlMaxEier.DisplayMember = ""
         Me.txtAnzahlMaxEier.DisplayText = ""
@@ -633,7 +633,7 @@ Partial Class frmAssiExportHabidesPlus
         Me.txtAnzahlMaxEier.TextColor = System.Drawing.Color.Black
         Me.txtAnzahlMaxEier.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahlMaxEier.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahlMaxEier.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtAnzahlMaxEier.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahlMaxEier.Value = ""
         Me.txtAnzahlMaxEier.ValueMember = ""
         Me.txtAnzahlMaxIndividuen.AccessibleName = "Individuen"
@@ -649,7 +649,7 @@ Partial Class frmAssiExportHabidesPlus
         Me.txtAnzahlMaxIndividuen.ButtonTabStop = False
         Me.txtAnzahlMaxIndividuen.ButtonToolTip = ""
         Me.txtAnzahlMaxIndividuen.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahlMaxIndividuen.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Write
+        Me.txtAnzahlMaxIndividuen.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahlMaxIndividuen.ContextMenuInt = Nothing
         Me.txtAnzahlMaxIndividuen.DisplayMember = ""
         Me.txtAnzahlMaxIndividuen.DisplayText = ""
@@ -696,7 +696,7 @@ Partial Class frmAssiExportHabidesPlus
         Me.txtAnzahlMaxIndividuen.TextColor = System.Drawing.Color.Black
         Me.txtAnzahlMaxIndividuen.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahlMaxIndividuen.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahlMaxIndividuen.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtAnzahlMaxIndividuen.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahlMaxIndividuen.Value = ""
         Me.txtAnzahlMaxIndividuen.ValueMember = ""
         Me.Page_Anzahl_Real.BorderStyle = System.Windows.Forms.BorderStyle.None

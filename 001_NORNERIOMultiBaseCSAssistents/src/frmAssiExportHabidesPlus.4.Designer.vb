@@ -94,12 +94,12 @@ Partial Class frmAssiExportHabidesPlus
         Me.txtAnzahlRealAndere.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahlRealAndere.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahlRealAndere.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahlRealAndere.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Leer
+        Me.txtAnzahlRealAndere.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahlRealAndere.ButtonImageUser = Nothing
         Me.txtAnzahlRealAndere.ButtonTabStop = False
         Me.txtAnzahlRealAndere.ButtonToolTip = ""
         Me.txtAnzahlRealAndere.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahlRealAndere.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Male
+        Me.txtAnzahlRealAndere.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahlRealAndere.ContextMenuInt = Nothing
         Me.txtAnzahlRealAndere.DisplayMember = ""
         Me.txtAnzahlRealAndere.DisplayText = ""
@@ -146,7 +146,7 @@ Partial Class frmAssiExportHabidesPlus
         Me.txtAnzahlRealAndere.TextColor = System.Drawing.Color.Black
         Me.txtAnzahlRealAndere.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahlRealAndere.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahlRealAndere.Type = NORNERIO.Standard.Controls.Eingabe.eType.ClearText
+        Me.txtAnzahlRealAndere.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahlRealAndere.Value = ""
         Me.txtAnzahlRealAndere.ValueMember = ""
         '
@@ -160,12 +160,12 @@ Partial Class frmAssiExportHabidesPlus
         Me.txtAnzahlRealRastplaetze.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahlRealRastplaetze.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahlRealRastplaetze.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahlRealRastplaetze.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Leer
+        Me.txtAnzahlRealRastplaetze.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahlRealRastplaetze.ButtonImageUser = Nothing
         Me.txtAnzahlRealRastplaetze.ButtonTabStop = False
         Me.txtAnzahlRealRastplaetze.ButtonToolTip = ""
         Me.txtAnzahlRealRastplaetze.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahlRealRastplaetze.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Male
+        Me.txtAnzahlRealRastplaetze.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahlRealRastplaetze.ContextMenuInt = Nothing
         Me.txtAnzahlRealRastplaetze.DisplayMember = ""
         Me.txtAnzahlRealRastplaetze.DisplayText = ""
@@ -212,7 +212,7 @@ Partial Class frmAssiExportHabidesPlus
         Me.txtAnzahlRealRastplaetze.TextColor = System.Drawing.Color.Black
         Me.txtAnzahlRealRastplaetze.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahlRealRastplaetze.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahlRealRastplaetze.Type = NORNERIO.Standard.Controls.Eingabe.eType.ClearText
+        Me.txtAnzahlRealRastplaetze.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahlRealRastplaetze.Value = ""
         Me.txtAnzahlRealRastplaetze.ValueMember = ""
         '
@@ -226,12 +226,12 @@ Partial Class frmAssiExportHabidesPlus
         Me.txtAnzahlRealBrutstaetten.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahlRealBrutstaetten.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahlRealBrutstaetten.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahlRealBrutstaetten.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Leer
+        Me.txtAnzahlRealBrutstaetten.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahlRealBrutstaetten.ButtonImageUser = Nothing
         Me.txtAnzahlRealBrutstaetten.ButtonTabStop = False
         Me.txtAnzahlRealBrutstaetten.ButtonToolTip = ""
         Me.txtAnzahlRealBrutstaetten.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahlRealBrutstaetten.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Male
+        Me.txtAnzahlRealBrutstaetten.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahlRealBrutstaetten.ContextMenuInt = Nothing
         Me.txtAnzahlRealBrutstaetten.DisplayMember = ""
         Me.txtAnzahlRealBrutstaetten.DisplayText = ""
@@ -278,7 +278,7 @@ Partial Class frmAssiExportHabidesPlus
         Me.txtAnzahlRealBrutstaetten.TextColor = System.Drawing.Color.Black
         Me.txtAnzahlRealBrutstaetten.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahlRealBrutstaetten.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahlRealBrutstaetten.Type = NORNERIO.Standard.Controls.Eingabe.eType.ClearText
+        Me.txtAnzahlRealBrutstaetten.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahlRealBrutstaetten.Value = ""
         Me.txtAnzahlRealBrutstaetten.ValueMember = ""
         '
@@ -292,12 +292,12 @@ Partial Class frmAssiExportHabidesPlus
         Me.txtAnzahlRealNester.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahlRealNester.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahlRealNester.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahlRealNester.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Leer
+        Me.txtAnzahlRealNester.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahlRealNester.ButtonImageUser = Nothing
         Me.txtAnzahlRealNester.ButtonTabStop = False
         Me.txtAnzahlRealNester.ButtonToolTip = ""
         Me.txtAnzahlRealNester.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahlRealNester.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Male
+        Me.txtAnzahlRealNester.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahlRealNester.ContextMenuInt = Nothing
         Me.txtAnzahlRealNester.DisplayMember = ""
         Me.txtAnzahlRealNester.DisplayText = ""
@@ -344,7 +344,7 @@ Partial Class frmAssiExportHabidesPlus
         Me.txtAnzahlRealNester.TextColor = System.Drawing.Color.Black
         Me.txtAnzahlRealNester.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahlRealNester.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahlRealNester.Type = NORNERIO.Standard.Controls.Eingabe.eType.ClearText
+        Me.txtAnzahlRealNester.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahlRealNester.Value = ""
         Me.txtAnzahlRealNester.ValueMember = ""
         '
@@ -358,12 +358,12 @@ Partial Class frmAssiExportHabidesPlus
         Me.txtAnzahlRealEier.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahlRealEier.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahlRealEier.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahlRealEier.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Leer
+        Me.txtAnzahlRealEier.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahlRealEier.ButtonImageUser = Nothing
         Me.txtAnzahlRealEier.ButtonTabStop = False
         Me.txtAnzahlRealEier.ButtonToolTip = ""
         Me.txtAnzahlRealEier.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahlRealEier.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Male
+        Me.txtAnzahlRealEier.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahlRealEier.ContextMenuInt = Nothing
         Me.txtAnzahlRealEier.DisplayMember = ""
         Me.txtAnzahlRealEier.DisplayText = ""
@@ -410,7 +410,7 @@ Partial Class frmAssiExportHabidesPlus
         Me.txtAnzahlRealEier.TextColor = System.Drawing.Color.Black
         Me.txtAnzahlRealEier.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahlRealEier.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahlRealEier.Type = NORNERIO.Standard.Controls.Eingabe.eType.ClearText
+        Me.txtAnzahlRealEier.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahlRealEier.Value = ""
         Me.txtAnzahlRealEier.ValueMember = ""
         '
@@ -424,12 +424,12 @@ Partial Class frmAssiExportHabidesPlus
         Me.txtAnzahlRealIndividuen.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahlRealIndividuen.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahlRealIndividuen.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahlRealIndividuen.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Leer
+        Me.txtAnzahlRealIndividuen.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahlRealIndividuen.ButtonImageUser = Nothing
         Me.txtAnzahlRealIndividuen.ButtonTabStop = False
         Me.txtAnzahlRealIndividuen.ButtonToolTip = ""
         Me.txtAnzahlRealIndividuen.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahlRealIndividuen.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Male
+        Me.txtAnzahlRealIndividuen.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahlRealIndividuen.ContextMenuInt = Nothing
         Me.txtAnzahlRealIndividuen.DisplayMember = ""
         Me.txtAnzahlRealIndividuen.DisplayText = ""
@@ -476,7 +476,7 @@ Partial Class frmAssiExportHabidesPlus
         Me.txtAnzahlRealIndividuen.TextColor = System.Drawing.Color.Black
         Me.txtAnzahlRealIndividuen.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahlRealIndividuen.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahlRealIndividuen.Type = NORNERIO.Standard.Controls.Eingabe.eType.ClearText
+        Me.txtAnzahlRealIndividuen.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahlRealIndividuen.Value = ""
         Me.txtAnzahlRealIndividuen.ValueMember = ""
         '
@@ -590,12 +590,12 @@ Partial Class frmAssiExportHabidesPlus
         Me.txtAlternativen.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAlternativen.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAlternativen.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAlternativen.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Leer
+        Me.txtAlternativen.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAlternativen.ButtonImageUser = Nothing
         Me.txtAlternativen.ButtonTabStop = False
         Me.txtAlternativen.ButtonToolTip = ""
         Me.txtAlternativen.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAlternativen.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Male
+        Me.txtAlternativen.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAlternativen.ContextMenuInt = Nothing
         Me.txtAlternativen.DisplayMember = ""
         Me.txtAlternativen.DisplayText = ""
@@ -643,7 +643,7 @@ Partial Class frmAssiExportHabidesPlus
         Me.txtAlternativen.TextColor = System.Drawing.Color.Black
         Me.txtAlternativen.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAlternativen.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAlternativen.Type = NORNERIO.Standard.Controls.Eingabe.eType.ClearText
+        Me.txtAlternativen.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAlternativen.Value = ""
         Me.txtAlternativen.ValueMember = ""
         '
@@ -673,12 +673,12 @@ Partial Class frmAssiExportHabidesPlus
         Me.txtNichtSchaedlich.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtNichtSchaedlich.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtNichtSchaedlich.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtNichtSchaedlich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Leer
+        Me.txtNichtSchaedlich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtNichtSchaedlich.ButtonImageUser = Nothing
         Me.txtNichtSchaedlich.ButtonTabStop = False
         Me.txtNichtSchaedlich.ButtonToolTip = ""
         Me.txtNichtSchaedlich.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtNichtSchaedlich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Male
+        Me.txtNichtSchaedlich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtNichtSchaedlich.ContextMenuInt = Nothing
         Me.txtNichtSchaedlich.DisplayMember = ""
         Me.txtNichtSchaedlich.DisplayText = ""
@@ -726,7 +726,7 @@ Partial Class frmAssiExportHabidesPlus
         Me.txtNichtSchaedlich.TextColor = System.Drawing.Color.Black
         Me.txtNichtSchaedlich.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtNichtSchaedlich.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtNichtSchaedlich.Type = NORNERIO.Standard.Controls.Eingabe.eType.ClearText
+        Me.txtNichtSchaedlich.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtNichtSchaedlich.Value = ""
         Me.txtNichtSchaedlich.ValueMember = ""
         '

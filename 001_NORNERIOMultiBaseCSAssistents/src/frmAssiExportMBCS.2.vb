@@ -40,7 +40,7 @@ Partial Public Class frmAssiExportMBCS
             'Exportdateiname
             sFileName = sFileName & Now.ToString("yyyy-MM-dd") & "_MBCS_Export.mbfilesx"
         End If
-        DialogType = Eingabe.eDialogType.Save
+        DialogType = Eingabe.eDialogType.SaveFileDialog
         Title = "MultiBaseCS Bilder & Dokumente exportieren ..."
         FileFilter = "MultiBaseCS Bilder & Dokumente Datei (*.mbfilesx)|*.mbfilesx"
         If sFileName.Trim() <> "" Then

@@ -462,12 +462,12 @@ Partial Class frmAssiExportMBCS
         Me.txtFileName.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtFileName.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtFileName.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtFileName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtFileName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtFileName.ButtonImageUser = Nothing
         Me.txtFileName.ButtonTabStop = False
         Me.txtFileName.ButtonToolTip = ""
         Me.txtFileName.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtFileName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Standard
+        Me.txtFileName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtFileName.ContextMenuInt = Nothing
         Me.txtFileName.DisplayMember = ""
         Me.txtFileName.DisplayText = ""
@@ -515,7 +515,7 @@ Partial Class frmAssiExportMBCS
         Me.txtFileName.TextColor = System.Drawing.Color.Black
         Me.txtFileName.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtFileName.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtFileName.Type = NORNERIO.Standard.Controls.Eingabe.eType.xString
+        Me.txtFileName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtFileName.Value = ""
         Me.txtFileName.ValueMember = ""
         '
@@ -585,12 +585,12 @@ Partial Class frmAssiExportMBCS
         Me.txtStoragePassword.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtStoragePassword.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtStoragePassword.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtStoragePassword.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtStoragePassword.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtStoragePassword.ButtonImageUser = Nothing
         Me.txtStoragePassword.ButtonTabStop = False
         Me.txtStoragePassword.ButtonToolTip = "Kennwort anzeigen"
         Me.txtStoragePassword.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtStoragePassword.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Standard
+        Me.txtStoragePassword.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtStoragePassword.ContextMenuInt = Nothing
         Me.txtStoragePassword.DisplayMember = ""
         Me.txtStoragePassword.DisplayText = ""
@@ -651,12 +651,12 @@ Partial Class frmAssiExportMBCS
         Me.txtDocuments_FilesOnline.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtDocuments_FilesOnline.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtDocuments_FilesOnline.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtDocuments_FilesOnline.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtDocuments_FilesOnline.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtDocuments_FilesOnline.ButtonImageUser = Nothing
         Me.txtDocuments_FilesOnline.ButtonTabStop = False
         Me.txtDocuments_FilesOnline.ButtonToolTip = ""
         Me.txtDocuments_FilesOnline.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtDocuments_FilesOnline.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Standard
+        Me.txtDocuments_FilesOnline.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtDocuments_FilesOnline.ContextMenuInt = Nothing
         Me.txtDocuments_FilesOnline.DisplayMember = ""
         Me.txtDocuments_FilesOnline.DisplayText = ""
@@ -704,7 +704,7 @@ Partial Class frmAssiExportMBCS
         Me.txtDocuments_FilesOnline.TextColor = System.Drawing.Color.Black
         Me.txtDocuments_FilesOnline.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtDocuments_FilesOnline.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtDocuments_FilesOnline.Type = NORNERIO.Standard.Controls.Eingabe.eType.xString
+        Me.txtDocuments_FilesOnline.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtDocuments_FilesOnline.Value = ""
         Me.txtDocuments_FilesOnline.ValueMember = ""
         '
@@ -727,12 +727,12 @@ Partial Class frmAssiExportMBCS
         Me.txtStorageEMail.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtStorageEMail.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtStorageEMail.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtStorageEMail.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtStorageEMail.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtStorageEMail.ButtonImageUser = Nothing
         Me.txtStorageEMail.ButtonTabStop = False
         Me.txtStorageEMail.ButtonToolTip = ""
         Me.txtStorageEMail.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtStorageEMail.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Standard
+        Me.txtStorageEMail.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtStorageEMail.ContextMenuInt = Nothing
         Me.txtStorageEMail.DisplayMember = ""
         Me.txtStorageEMail.DisplayText = ""
@@ -779,7 +779,7 @@ Partial Class frmAssiExportMBCS
         Me.txtStorageEMail.TextColor = System.Drawing.Color.Black
         Me.txtStorageEMail.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtStorageEMail.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtStorageEMail.Type = NORNERIO.Standard.Controls.Eingabe.eType.xString
+        Me.txtStorageEMail.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtStorageEMail.Value = ""
         Me.txtStorageEMail.ValueMember = ""
         '
@@ -793,12 +793,12 @@ Partial Class frmAssiExportMBCS
         Me.txtStorageUserName.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtStorageUserName.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtStorageUserName.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtStorageUserName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtStorageUserName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtStorageUserName.ButtonImageUser = Nothing
         Me.txtStorageUserName.ButtonTabStop = False
         Me.txtStorageUserName.ButtonToolTip = ""
         Me.txtStorageUserName.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtStorageUserName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Standard
+        Me.txtStorageUserName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtStorageUserName.ContextMenuInt = Nothing
         Me.txtStorageUserName.DisplayMember = ""
         Me.txtStorageUserName.DisplayText = ""
@@ -845,7 +845,7 @@ Partial Class frmAssiExportMBCS
         Me.txtStorageUserName.TextColor = System.Drawing.Color.Black
         Me.txtStorageUserName.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtStorageUserName.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtStorageUserName.Type = NORNERIO.Standard.Controls.Eingabe.eType.xString
+        Me.txtStorageUserName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtStorageUserName.Value = ""
         Me.txtStorageUserName.ValueMember = ""
         '
@@ -860,12 +860,12 @@ Partial Class frmAssiExportMBCS
         Me.txtStorageDescription.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtStorageDescription.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtStorageDescription.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtStorageDescription.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtStorageDescription.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtStorageDescription.ButtonImageUser = Nothing
         Me.txtStorageDescription.ButtonTabStop = False
         Me.txtStorageDescription.ButtonToolTip = ""
         Me.txtStorageDescription.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtStorageDescription.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Standard
+        Me.txtStorageDescription.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtStorageDescription.ContextMenuInt = Nothing
         Me.txtStorageDescription.DisplayMember = ""
         Me.txtStorageDescription.DisplayText = ""
@@ -912,7 +912,7 @@ Partial Class frmAssiExportMBCS
         Me.txtStorageDescription.TextColor = System.Drawing.Color.Black
         Me.txtStorageDescription.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtStorageDescription.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtStorageDescription.Type = NORNERIO.Standard.Controls.Eingabe.eType.xString
+        Me.txtStorageDescription.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtStorageDescription.Value = ""
         Me.txtStorageDescription.ValueMember = ""
         '
@@ -1402,12 +1402,12 @@ Partial Class frmAssiExportMBCS
         Me.cboFFHZeitraumVon.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboFFHZeitraumVon.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboFFHZeitraumVon.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboFFHZeitraumVon.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.cboFFHZeitraumVon.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboFFHZeitraumVon.ButtonImageUser = Nothing
         Me.cboFFHZeitraumVon.ButtonTabStop = False
         Me.cboFFHZeitraumVon.ButtonToolTip = ""
         Me.cboFFHZeitraumVon.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboFFHZeitraumVon.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Standard
+        Me.cboFFHZeitraumVon.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboFFHZeitraumVon.ContextMenuInt = Nothing
         Me.cboFFHZeitraumVon.DisplayMember = ""
         Me.cboFFHZeitraumVon.DisplayText = ""
@@ -1455,7 +1455,7 @@ Partial Class frmAssiExportMBCS
         Me.cboFFHZeitraumVon.TextColor = System.Drawing.Color.Black
         Me.cboFFHZeitraumVon.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboFFHZeitraumVon.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.cboFFHZeitraumVon.Type = NORNERIO.Standard.Controls.Eingabe.eType.xYear
+        Me.cboFFHZeitraumVon.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.cboFFHZeitraumVon.Value = ""
         Me.cboFFHZeitraumVon.ValueMember = ""
         '
@@ -1469,12 +1469,12 @@ Partial Class frmAssiExportMBCS
         Me.cboFFHZeitraumBis.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboFFHZeitraumBis.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboFFHZeitraumBis.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboFFHZeitraumBis.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.cboFFHZeitraumBis.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboFFHZeitraumBis.ButtonImageUser = Nothing
         Me.cboFFHZeitraumBis.ButtonTabStop = False
         Me.cboFFHZeitraumBis.ButtonToolTip = ""
         Me.cboFFHZeitraumBis.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboFFHZeitraumBis.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Standard
+        Me.cboFFHZeitraumBis.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboFFHZeitraumBis.ContextMenuInt = Nothing
         Me.cboFFHZeitraumBis.DisplayMember = ""
         Me.cboFFHZeitraumBis.DisplayText = ""
@@ -1522,7 +1522,7 @@ Partial Class frmAssiExportMBCS
         Me.cboFFHZeitraumBis.TextColor = System.Drawing.Color.Black
         Me.cboFFHZeitraumBis.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboFFHZeitraumBis.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.cboFFHZeitraumBis.Type = NORNERIO.Standard.Controls.Eingabe.eType.xYear
+        Me.cboFFHZeitraumBis.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.cboFFHZeitraumBis.Value = ""
         Me.cboFFHZeitraumBis.ValueMember = ""
         '

@@ -285,12 +285,12 @@ Partial Class frmAssiExportMBCSMasterData
     Me.txtFileName.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
     Me.txtFileName.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
     Me.txtFileName.BackGroundColor = System.Drawing.Color.Empty
-    Me.txtFileName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Text_Open
+    Me.txtFileName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
     Me.txtFileName.ButtonImageUser = Nothing
     Me.txtFileName.ButtonTabStop = False
     Me.txtFileName.ButtonToolTip = ""
     Me.txtFileName.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.txtFileName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Invisible
+    Me.txtFileName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
     Me.txtFileName.ContextMenuInt = Nothing
     Me.txtFileName.DisplayMember = ""
     Me.txtFileName.DisplayText = ""
@@ -338,7 +338,7 @@ Partial Class frmAssiExportMBCSMasterData
     Me.txtFileName.TextColor = System.Drawing.Color.Black
     Me.txtFileName.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtFileName.TextReadOnlyColor = System.Drawing.Color.Gray
-    Me.txtFileName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+    Me.txtFileName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
     Me.txtFileName.Value = ""
     Me.txtFileName.ValueMember = ""
     '
@@ -406,12 +406,12 @@ Partial Class frmAssiExportMBCSMasterData
     Me.txtStoragePassword.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
     Me.txtStoragePassword.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
     Me.txtStoragePassword.BackGroundColor = System.Drawing.Color.Empty
-    Me.txtStoragePassword.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Text_Open
+    Me.txtStoragePassword.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
     Me.txtStoragePassword.ButtonImageUser = Nothing
     Me.txtStoragePassword.ButtonTabStop = False
     Me.txtStoragePassword.ButtonToolTip = "Kennwort anzeigen"
     Me.txtStoragePassword.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.txtStoragePassword.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Invisible
+    Me.txtStoragePassword.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
     Me.txtStoragePassword.ContextMenuInt = Nothing
     Me.txtStoragePassword.DisplayMember = ""
     Me.txtStoragePassword.DisplayText = ""
@@ -472,12 +472,12 @@ Partial Class frmAssiExportMBCSMasterData
     Me.txtStorageEMail.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
     Me.txtStorageEMail.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
     Me.txtStorageEMail.BackGroundColor = System.Drawing.Color.Empty
-    Me.txtStorageEMail.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Text_Open
+    Me.txtStorageEMail.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
     Me.txtStorageEMail.ButtonImageUser = Nothing
     Me.txtStorageEMail.ButtonTabStop = False
     Me.txtStorageEMail.ButtonToolTip = ""
     Me.txtStorageEMail.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.txtStorageEMail.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Invisible
+    Me.txtStorageEMail.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
     Me.txtStorageEMail.ContextMenuInt = Nothing
     Me.txtStorageEMail.DisplayMember = ""
     Me.txtStorageEMail.DisplayText = ""
@@ -524,7 +524,7 @@ Partial Class frmAssiExportMBCSMasterData
     Me.txtStorageEMail.TextColor = System.Drawing.Color.Black
     Me.txtStorageEMail.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtStorageEMail.TextReadOnlyColor = System.Drawing.Color.Gray
-    Me.txtStorageEMail.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+    Me.txtStorageEMail.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
     Me.txtStorageEMail.Value = ""
     Me.txtStorageEMail.ValueMember = ""
     '
@@ -538,12 +538,12 @@ Partial Class frmAssiExportMBCSMasterData
     Me.txtStorageUserName.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
     Me.txtStorageUserName.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
     Me.txtStorageUserName.BackGroundColor = System.Drawing.Color.Empty
-    Me.txtStorageUserName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Text_Open
+    Me.txtStorageUserName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
     Me.txtStorageUserName.ButtonImageUser = Nothing
     Me.txtStorageUserName.ButtonTabStop = False
     Me.txtStorageUserName.ButtonToolTip = ""
     Me.txtStorageUserName.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.txtStorageUserName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Invisible
+    Me.txtStorageUserName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
     Me.txtStorageUserName.ContextMenuInt = Nothing
     Me.txtStorageUserName.DisplayMember = ""
     Me.txtStorageUserName.DisplayText = ""
@@ -590,7 +590,7 @@ Partial Class frmAssiExportMBCSMasterData
     Me.txtStorageUserName.TextColor = System.Drawing.Color.Black
     Me.txtStorageUserName.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtStorageUserName.TextReadOnlyColor = System.Drawing.Color.Gray
-    Me.txtStorageUserName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+    Me.txtStorageUserName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
     Me.txtStorageUserName.Value = ""
     Me.txtStorageUserName.ValueMember = ""
     '
@@ -604,12 +604,12 @@ Partial Class frmAssiExportMBCSMasterData
     Me.txtStorageDescription.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
     Me.txtStorageDescription.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
     Me.txtStorageDescription.BackGroundColor = System.Drawing.Color.Empty
-    Me.txtStorageDescription.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Text_Open
+    Me.txtStorageDescription.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
     Me.txtStorageDescription.ButtonImageUser = Nothing
     Me.txtStorageDescription.ButtonTabStop = False
     Me.txtStorageDescription.ButtonToolTip = ""
     Me.txtStorageDescription.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.txtStorageDescription.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Invisible
+    Me.txtStorageDescription.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
     Me.txtStorageDescription.ContextMenuInt = Nothing
     Me.txtStorageDescription.DisplayMember = ""
     Me.txtStorageDescription.DisplayText = ""
@@ -656,7 +656,7 @@ Partial Class frmAssiExportMBCSMasterData
     Me.txtStorageDescription.TextColor = System.Drawing.Color.Black
     Me.txtStorageDescription.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtStorageDescription.TextReadOnlyColor = System.Drawing.Color.Gray
-    Me.txtStorageDescription.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+    Me.txtStorageDescription.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
     Me.txtStorageDescription.Value = ""
     Me.txtStorageDescription.ValueMember = ""
     '

@@ -682,7 +682,7 @@ Public Class frmAssiExportMBCSMasterData
             sFileName &= Now.ToString("yyyy-MM-dd") & "_MBCS_Export.mbce"
         End If
 
-        DialogType = Eingabe.eDialogType.SaveFile
+        DialogType = Eingabe.eDialogType.SaveFileDialog
         Title = "MultiBaseCS-Datenbank exportieren ..."
 
         If optMBCEX.Checked Then
@@ -753,13 +753,13 @@ Public Class frmAssiExportMBCSMasterData
 
         Select Case MBCEExportModus
             Case eMBCEExportModus.File
-                _App.System.ShowHelp(clsEnums.eHelpContext.Assi_Export_Datenbank_Dateiname, "")
+                _App.System.ShowHelp(clsEnums.eHelpContext.Export_MultiBaseCS_Datenbank, "")
 
             Case eMBCEExportModus.Online
-                _App.System.ShowHelp(clsEnums.eHelpContext.Assi_Export_Datenbank_Online, "")
+                _App.System.ShowHelp(clsEnums.eHelpContext.Export_MultiBaseCS_Online_Speicher, "")
 
             Case Else
-                _App.System.ShowHelp(clsEnums.eHelpContext.Assi_Export_Datenbank_Dateiname, "")
+                _App.System.ShowHelp(clsEnums.eHelpContext.Export_MultiBaseCS_Datenbank, "")
         End Select
 
     End Sub

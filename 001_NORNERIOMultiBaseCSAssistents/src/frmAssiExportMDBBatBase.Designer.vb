@@ -299,7 +299,7 @@ Partial Class frmAssiExportMDBBatBase
         Me.txtWinterEnde.ButtonTabStop = False
         Me.txtWinterEnde.ButtonToolTip = ""
         Me.txtWinterEnde.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtWinterEnde.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.SeparateByCRLF
+        Me.txtWinterEnde.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtWinterEnde.ContextMenuInt = Nothing
         Me.txtWinterEnde.DisplayMember = ""
         Me.txtWinterEnde.DisplayText = ""
@@ -347,7 +347,7 @@ Partial Class frmAssiExportMDBBatBase
         Me.txtWinterEnde.TextColor = System.Drawing.Color.Black
         Me.txtWinterEnde.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtWinterEnde.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtWinterEnde.Type = NORNERIO.Standard.Controls.Eingabe.eType.Wort
+        Me.txtWinterEnde.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtWinterEnde.Value = ""
         Me.txtWinterEnde.ValueMember = ""
         '
@@ -364,7 +364,7 @@ Partial Class frmAssiExportMDBBatBase
         Me.txtWinterStart.ButtonTabStop = False
         Me.txtWinterStart.ButtonToolTip = ""
         Me.txtWinterStart.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtWinterStart.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.SeparateByCRLF
+        Me.txtWinterStart.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtWinterStart.ContextMenuInt = Nothing
         Me.txtWinterStart.DisplayMember = ""
         Me.txtWinterStart.DisplayText = ""
@@ -412,7 +412,7 @@ Partial Class frmAssiExportMDBBatBase
         Me.txtWinterStart.TextColor = System.Drawing.Color.Black
         Me.txtWinterStart.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtWinterStart.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtWinterStart.Type = NORNERIO.Standard.Controls.Eingabe.eType.Wort
+        Me.txtWinterStart.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtWinterStart.Value = ""
         Me.txtWinterStart.ValueMember = ""
         '
@@ -429,7 +429,7 @@ Partial Class frmAssiExportMDBBatBase
         Me.cboZeitraumModus.ButtonTabStop = False
         Me.cboZeitraumModus.ButtonToolTip = ""
         Me.cboZeitraumModus.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboZeitraumModus.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.SeparateByCRLF
+        Me.cboZeitraumModus.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboZeitraumModus.ContextMenuInt = Nothing
         Me.cboZeitraumModus.DisplayMember = ""
         Me.cboZeitraumModus.DisplayText = ""
@@ -477,7 +477,7 @@ Partial Class frmAssiExportMDBBatBase
         Me.cboZeitraumModus.TextColor = System.Drawing.Color.Black
         Me.cboZeitraumModus.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboZeitraumModus.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboZeitraumModus.Type = NORNERIO.Standard.Controls.Eingabe.eType.Liste
+        Me.cboZeitraumModus.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboZeitraumModus.Value = ""
         Me.cboZeitraumModus.ValueMember = ""
         '
@@ -535,7 +535,7 @@ Partial Class frmAssiExportMDBBatBase
         Me.txtFileName.ButtonTabStop = False
         Me.txtFileName.ButtonToolTip = ""
         Me.txtFileName.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtFileName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.SeparateByCRLF
+        Me.txtFileName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtFileName.ContextMenuInt = Nothing
         Me.txtFileName.DisplayMember = ""
         Me.txtFileName.DisplayText = ""
@@ -583,7 +583,7 @@ Partial Class frmAssiExportMDBBatBase
         Me.txtFileName.TextColor = System.Drawing.Color.Black
         Me.txtFileName.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtFileName.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtFileName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Wort
+        Me.txtFileName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtFileName.Value = ""
         Me.txtFileName.ValueMember = ""
         '

@@ -21,7 +21,7 @@ Public Class frmAssiExportMDBBatBase
             If optDataBase.Checked Then
                 Return clsEnums.eDataSourceMode.Database
             Else
-                Return clsEnums.eDataSourceMode.Selection
+                Return clsEnums.eDataSourceMode.SelectedEntrys
             End If
         End Get
     End Property
@@ -133,7 +133,7 @@ Public Class frmAssiExportMDBBatBase
         Cancel = False
         ' Opens the save dialog on the current path.
         FileName = txtFileName.Value
-        DialogType = Standard.Controls.Eingabe.eDialogType.SaveAs
+        DialogType = Standard.Controls.Eingabe.eDialogType.SaveFileDialog
         Title = "Microsoft Access-Datenbank exportieren ..."
         FileFilter = "Microsoft Access-Datenbank (*.mdb)|*.mdb"
         FilterIndex = 1

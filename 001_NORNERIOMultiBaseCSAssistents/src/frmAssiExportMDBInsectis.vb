@@ -22,9 +22,9 @@ Public Class frmAssiExportMDBInsectis
             ' Anything other than optDataBase counts as Filter, which is also the designer
             ' default.
             If optDataBase.Checked Then
-                Return MultiBaseCS.BaseClasses.clsEnums.eDataSourceMode.DatenbankTabelle
+                Return MultiBaseCS.BaseClasses.clsEnums.eDataSourceMode.DataBase
             Else
-                Return MultiBaseCS.BaseClasses.clsEnums.eDataSourceMode.Filter
+                Return MultiBaseCS.BaseClasses.clsEnums.eDataSourceMode.ActiveFilter
             End If
         End Get
     End Property
@@ -103,7 +103,7 @@ Public Class frmAssiExportMDBInsectis
             Cancel = False
             ' Presetting the name makes the save dialog open on the last chosen file.
             FileName = .Value
-            DialogType = Standard.Controls.Eingabe.eDialogType.SaveFile
+            DialogType = Standard.Controls.Eingabe.eDialogType.SaveFileDialog
             Title = "Microsoft Access-Datenbank exportieren ..."
             FileFilter = "Microsoft Access-Datenbank (*.mdb)|*.mdb"
             FilterIndex = 1

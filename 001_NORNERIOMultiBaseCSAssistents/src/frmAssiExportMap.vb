@@ -625,7 +625,7 @@ Public Class frmAssiExportMap
 
     Private Sub WizardControl_Help(ByVal sender As Object, ByVal e As EventArgs) Handles WizardControl.Help
         If _App Is Nothing Then Exit Sub
-        _App.System.ShowHelp(eHelpContext.Export_FundKartenVorlageErstellen, "")
+        _App.System.ShowHelp(eHelpContext.Kartenexport, "")
 
     End Sub
 

@@ -284,12 +284,12 @@ Partial Class frmAssiExportNaturgucker
     Me.txtPassword.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
     Me.txtPassword.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
     Me.txtPassword.BackGroundColor = System.Drawing.Color.Empty
-    Me.txtPassword.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Expand
+    Me.txtPassword.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
     Me.txtPassword.ButtonImageUser = Nothing
     Me.txtPassword.ButtonTabStop = False
     Me.txtPassword.ButtonToolTip = "Kennwort anzeigen"
     Me.txtPassword.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.txtPassword.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.IgnoreListItems
+    Me.txtPassword.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
     Me.txtPassword.ContextMenuInt = Nothing
     Me.txtPassword.DisplayMember = ""
     Me.txtPassword.DisplayText = ""
@@ -336,7 +336,7 @@ Partial Class frmAssiExportNaturgucker
     Me.txtPassword.TextColor = System.Drawing.Color.Black
     Me.txtPassword.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtPassword.TextReadOnlyColor = System.Drawing.Color.Gray
-    Me.txtPassword.Type = NORNERIO.Standard.Controls.Eingabe.eType.Kennwort
+    Me.txtPassword.Type = NORNERIO.Standard.Controls.Eingabe.eType.Password
     Me.txtPassword.Value = ""
     Me.txtPassword.ValueMember = ""
     '
@@ -350,12 +350,12 @@ Partial Class frmAssiExportNaturgucker
     Me.txtBenutzername.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
     Me.txtBenutzername.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
     Me.txtBenutzername.BackGroundColor = System.Drawing.Color.Empty
-    Me.txtBenutzername.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Expand
+    Me.txtBenutzername.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
     Me.txtBenutzername.ButtonImageUser = Nothing
     Me.txtBenutzername.ButtonTabStop = False
     Me.txtBenutzername.ButtonToolTip = ""
     Me.txtBenutzername.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.txtBenutzername.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.IgnoreListItems
+    Me.txtBenutzername.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
     Me.txtBenutzername.ContextMenuInt = Nothing
     Me.txtBenutzername.DisplayMember = ""
     Me.txtBenutzername.DisplayText = ""
@@ -402,7 +402,7 @@ Partial Class frmAssiExportNaturgucker
     Me.txtBenutzername.TextColor = System.Drawing.Color.Black
     Me.txtBenutzername.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtBenutzername.TextReadOnlyColor = System.Drawing.Color.Gray
-    Me.txtBenutzername.Type = NORNERIO.Standard.Controls.Eingabe.eType.Standard
+    Me.txtBenutzername.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
     Me.txtBenutzername.Value = ""
     Me.txtBenutzername.ValueMember = ""
     '

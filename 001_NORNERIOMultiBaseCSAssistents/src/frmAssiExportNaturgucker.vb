@@ -45,9 +45,9 @@ Public Class frmAssiExportNaturgucker
       ' Any state other than the database option counts as filtered data. The filter option is
       ' checked by default.
       If optDataBase.Checked Then
-        Return clsEnums.eDataSourceMode.GesamtDatenbank
+        Return clsEnums.eDataSourceMode.DataBase
       Else
-        Return clsEnums.eDataSourceMode.FilteredData
+        Return clsEnums.eDataSourceMode.ActiveFilter
       End If
     End Get
   End Property

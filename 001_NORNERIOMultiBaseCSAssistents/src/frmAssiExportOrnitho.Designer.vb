@@ -336,12 +336,12 @@ Partial Class frmAssiExportOrnitho
         Me.txtPassword.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtPassword.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtPassword.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtPassword.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ModulSuchen
+        Me.txtPassword.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtPassword.ButtonImageUser = Nothing
         Me.txtPassword.ButtonTabStop = False
         Me.txtPassword.ButtonToolTip = "Kennwort anzeigen"
         Me.txtPassword.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtPassword.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UncheckAll
+        Me.txtPassword.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtPassword.ContextMenuInt = Nothing
         Me.txtPassword.DisplayMember = ""
         Me.txtPassword.DisplayText = ""
@@ -388,7 +388,7 @@ Partial Class frmAssiExportOrnitho
         Me.txtPassword.TextColor = System.Drawing.Color.Black
         Me.txtPassword.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtPassword.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtPassword.Type = NORNERIO.Standard.Controls.Eingabe.eType.Kennwort
+        Me.txtPassword.Type = NORNERIO.Standard.Controls.Eingabe.eType.Password
         Me.txtPassword.Value = ""
         Me.txtPassword.ValueMember = ""
         '
@@ -402,12 +402,12 @@ Partial Class frmAssiExportOrnitho
         Me.txtBenutzername.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBenutzername.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBenutzername.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBenutzername.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ModulSuchen
+        Me.txtBenutzername.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtBenutzername.ButtonImageUser = Nothing
         Me.txtBenutzername.ButtonTabStop = False
         Me.txtBenutzername.ButtonToolTip = ""
         Me.txtBenutzername.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBenutzername.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UncheckAll
+        Me.txtBenutzername.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtBenutzername.ContextMenuInt = Nothing
         Me.txtBenutzername.DisplayMember = ""
         Me.txtBenutzername.DisplayText = ""
@@ -454,7 +454,7 @@ Partial Class frmAssiExportOrnitho
         Me.txtBenutzername.TextColor = System.Drawing.Color.Black
         Me.txtBenutzername.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBenutzername.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtBenutzername.Type = NORNERIO.Standard.Controls.Eingabe.eType.eMail
+        Me.txtBenutzername.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBenutzername.Value = ""
         Me.txtBenutzername.ValueMember = ""
         '
@@ -519,12 +519,12 @@ Partial Class frmAssiExportOrnitho
         Me.txtDatumEnde.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtDatumEnde.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtDatumEnde.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtDatumEnde.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ModulSuchen
+        Me.txtDatumEnde.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtDatumEnde.ButtonImageUser = Nothing
         Me.txtDatumEnde.ButtonTabStop = False
         Me.txtDatumEnde.ButtonToolTip = "Datum auswählen..."
         Me.txtDatumEnde.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtDatumEnde.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UncheckAll
+        Me.txtDatumEnde.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtDatumEnde.ContextMenuInt = Nothing
         Me.txtDatumEnde.DisplayMember = ""
         Me.txtDatumEnde.DisplayText = ""
@@ -585,12 +585,12 @@ Partial Class frmAssiExportOrnitho
         Me.txtDatumStart.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtDatumStart.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtDatumStart.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtDatumStart.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ModulSuchen
+        Me.txtDatumStart.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtDatumStart.ButtonImageUser = Nothing
         Me.txtDatumStart.ButtonTabStop = False
         Me.txtDatumStart.ButtonToolTip = "Datum auswählen..."
         Me.txtDatumStart.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtDatumStart.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UncheckAll
+        Me.txtDatumStart.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtDatumStart.ContextMenuInt = Nothing
         Me.txtDatumStart.DisplayMember = ""
         Me.txtDatumStart.DisplayText = ""

@@ -65,7 +65,7 @@ Public Class frmAssiExportOrnitho
             If optDataBase.Checked Then
                 Return eDataSourceMode.DataBase
             Else
-                Return eDataSourceMode.CurrentFilter
+                Return eDataSourceMode.ActiveFilter
             End If
         End Get
     End Property

@@ -28,7 +28,7 @@ Partial Public Class frmAssiExportShape
         Get
             ' Any state other than optDataBase being checked counts as Dataset.
             If optDataBase.Checked = True Then Return BaseClasses.clsEnums.eDataSourceMode.Database
-            Return BaseClasses.clsEnums.eDataSourceMode.Dataset
+            Return BaseClasses.clsEnums.eDataSourceMode.DataBase
         End Get
     End Property
 

@@ -71,7 +71,7 @@ Partial Public Class frmAssiExportShape
             Case eExportAssiType.MDB_Beobachtungen
                 ' This type shows its own dialog directly. Cancel is set afterwards so the control
                 ' does not open a second dialog with the ByRef values.
-                txtShapeFile.ShowFileDialog(Eingabe.eDialogType.Export, "Microsoft Access-Datenbank exportieren ...", txtShapeFile.Value,
+                txtShapeFile.ShowFileDialog(Eingabe.eDialogType.OpenFileDialog, "Microsoft Access-Datenbank exportieren ...", txtShapeFile.Value,
                                             "Microsoft Access-Datenbank (*.mdb)|*.mdb", 1, False)
                 Cancel = True
             Case eExportAssiType.PictureDocuments

@@ -416,7 +416,7 @@ Partial Class frmAssiExportShape
         Me.txtWinterEnde.ButtonTabStop = False
         Me.txtWinterEnde.ButtonToolTip = ""
         Me.txtWinterEnde.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtWinterEnde.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Warning
+        Me.txtWinterEnde.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtWinterEnde.ContextMenuInt = Nothing
         Me.txtWinterEnde.DisplayMember = ""
         Me.txtWinterEnde.DisplayText = ""
@@ -480,7 +480,7 @@ Partial Class frmAssiExportShape
         Me.txtWinterStart.ButtonTabStop = False
         Me.txtWinterStart.ButtonToolTip = ""
         Me.txtWinterStart.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtWinterStart.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Warning
+        Me.txtWinterStart.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtWinterStart.ContextMenuInt = Nothing
         Me.txtWinterStart.DisplayMember = ""
         Me.txtWinterStart.DisplayText = ""
@@ -544,7 +544,7 @@ Partial Class frmAssiExportShape
         Me.cboZeitraumModus.ButtonTabStop = False
         Me.cboZeitraumModus.ButtonToolTip = ""
         Me.cboZeitraumModus.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboZeitraumModus.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Warning
+        Me.cboZeitraumModus.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboZeitraumModus.ContextMenuInt = Nothing
         Me.cboZeitraumModus.DisplayMember = ""
         Me.cboZeitraumModus.DisplayText = ""
@@ -591,7 +591,7 @@ Partial Class frmAssiExportShape
         Me.cboZeitraumModus.TextColor = System.Drawing.Color.Black
         Me.cboZeitraumModus.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(248, 248, 248)
         Me.cboZeitraumModus.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboZeitraumModus.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBoxDropDownList
+        Me.cboZeitraumModus.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboZeitraumModus.Value = ""
         Me.cboZeitraumModus.ValueMember = ""
         '
@@ -622,7 +622,7 @@ Partial Class frmAssiExportShape
         Me.cboWiederfund.ButtonTabStop = False
         Me.cboWiederfund.ButtonToolTip = ""
         Me.cboWiederfund.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboWiederfund.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Warning
+        Me.cboWiederfund.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboWiederfund.ContextMenuInt = Nothing
         Me.cboWiederfund.DisplayMember = ""
         Me.cboWiederfund.DisplayText = ""
@@ -669,7 +669,7 @@ Partial Class frmAssiExportShape
         Me.cboWiederfund.TextColor = System.Drawing.Color.Black
         Me.cboWiederfund.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(248, 248, 248)
         Me.cboWiederfund.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboWiederfund.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBoxDropDownList
+        Me.cboWiederfund.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboWiederfund.Value = ""
         Me.cboWiederfund.ValueMember = ""
         '
@@ -686,7 +686,7 @@ Partial Class frmAssiExportShape
         Me.cboBeringung.ButtonTabStop = False
         Me.cboBeringung.ButtonToolTip = ""
         Me.cboBeringung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboBeringung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Warning
+        Me.cboBeringung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboBeringung.ContextMenuInt = Nothing
         Me.cboBeringung.DisplayMember = ""
         Me.cboBeringung.DisplayText = ""
@@ -733,7 +733,7 @@ Partial Class frmAssiExportShape
         Me.cboBeringung.TextColor = System.Drawing.Color.Black
         Me.cboBeringung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(248, 248, 248)
         Me.cboBeringung.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboBeringung.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBoxDropDownList
+        Me.cboBeringung.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboBeringung.Value = ""
         Me.cboBeringung.ValueMember = ""
         '
@@ -796,7 +796,7 @@ Partial Class frmAssiExportShape
         Me.txtLayerName.ButtonTabStop = False
         Me.txtLayerName.ButtonToolTip = ""
         Me.txtLayerName.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtLayerName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Warning
+        Me.txtLayerName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtLayerName.ContextMenuInt = Nothing
         Me.txtLayerName.DisplayMember = ""
         Me.txtLayerName.DisplayText = ""
@@ -860,7 +860,7 @@ Partial Class frmAssiExportShape
         Me.txtShapeFile.ButtonTabStop = False
         Me.txtShapeFile.ButtonToolTip = ""
         Me.txtShapeFile.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtShapeFile.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Warning
+        Me.txtShapeFile.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtShapeFile.ContextMenuInt = Nothing
         Me.txtShapeFile.DisplayMember = ""
         Me.txtShapeFile.DisplayText = ""
@@ -1021,7 +1021,7 @@ Partial Class frmAssiExportShape
         Me.txtJahrBis.ButtonTabStop = False
         Me.txtJahrBis.ButtonToolTip = ""
         Me.txtJahrBis.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtJahrBis.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Warning
+        Me.txtJahrBis.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtJahrBis.ContextMenuInt = Nothing
         Me.txtJahrBis.DisplayMember = ""
         Me.txtJahrBis.DisplayText = ""
@@ -1086,7 +1086,7 @@ Partial Class frmAssiExportShape
         Me.txtJahrVon.ButtonTabStop = False
         Me.txtJahrVon.ButtonToolTip = ""
         Me.txtJahrVon.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtJahrVon.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Warning
+        Me.txtJahrVon.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtJahrVon.ContextMenuInt = Nothing
         Me.txtJahrVon.DisplayMember = ""
         Me.txtJahrVon.DisplayText = ""
@@ -1267,7 +1267,7 @@ Partial Class frmAssiExportShape
         Me.txtBatBase_ZentralY.ButtonTabStop = False
         Me.txtBatBase_ZentralY.ButtonToolTip = ""
         Me.txtBatBase_ZentralY.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBatBase_ZentralY.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Warning
+        Me.txtBatBase_ZentralY.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtBatBase_ZentralY.ContextMenuInt = Nothing
         Me.txtBatBase_ZentralY.DisplayMember = ""
         Me.txtBatBase_ZentralY.DisplayText = ""
@@ -1332,7 +1332,7 @@ Partial Class frmAssiExportShape
         Me.txtBatBase_ZentralX.ButtonTabStop = False
         Me.txtBatBase_ZentralX.ButtonToolTip = ""
         Me.txtBatBase_ZentralX.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBatBase_ZentralX.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Warning
+        Me.txtBatBase_ZentralX.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtBatBase_ZentralX.ContextMenuInt = Nothing
         Me.txtBatBase_ZentralX.DisplayMember = ""
         Me.txtBatBase_ZentralX.DisplayText = ""
@@ -1491,7 +1491,7 @@ Partial Class frmAssiExportShape
         Me.txtBatBase_Exportmodus.ButtonTabStop = False
         Me.txtBatBase_Exportmodus.ButtonToolTip = ""
         Me.txtBatBase_Exportmodus.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBatBase_Exportmodus.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Warning
+        Me.txtBatBase_Exportmodus.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtBatBase_Exportmodus.ContextMenuInt = Nothing
         Me.txtBatBase_Exportmodus.DisplayMember = ""
         Me.txtBatBase_Exportmodus.DisplayText = ""
@@ -1538,7 +1538,7 @@ Partial Class frmAssiExportShape
         Me.txtBatBase_Exportmodus.TextColor = System.Drawing.Color.Black
         Me.txtBatBase_Exportmodus.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(248, 248, 248)
         Me.txtBatBase_Exportmodus.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtBatBase_Exportmodus.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBoxDropDownList
+        Me.txtBatBase_Exportmodus.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.txtBatBase_Exportmodus.Value = ""
         Me.txtBatBase_Exportmodus.ValueMember = ""
         '
@@ -1652,7 +1652,7 @@ Partial Class frmAssiExportShape
         Me.cboBuffer.ButtonTabStop = False
         Me.cboBuffer.ButtonToolTip = ""
         Me.cboBuffer.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboBuffer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Warning
+        Me.cboBuffer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboBuffer.ContextMenuInt = Nothing
         Me.cboBuffer.DisplayMember = ""
         Me.cboBuffer.DisplayText = ""
@@ -1700,7 +1700,7 @@ Partial Class frmAssiExportShape
         Me.cboBuffer.TextColor = System.Drawing.Color.Black
         Me.cboBuffer.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(248, 248, 248)
         Me.cboBuffer.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboBuffer.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.cboBuffer.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboBuffer.Value = ""
         Me.cboBuffer.ValueMember = ""
         '
@@ -1755,7 +1755,7 @@ Partial Class frmAssiExportShape
         Me.cboRasterModus_Raster.ButtonTabStop = False
         Me.cboRasterModus_Raster.ButtonToolTip = ""
         Me.cboRasterModus_Raster.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboRasterModus_Raster.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Warning
+        Me.cboRasterModus_Raster.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboRasterModus_Raster.ContextMenuInt = Nothing
         Me.cboRasterModus_Raster.DisplayMember = ""
         Me.cboRasterModus_Raster.DisplayText = ""
@@ -1802,7 +1802,7 @@ Partial Class frmAssiExportShape
         Me.cboRasterModus_Raster.TextColor = System.Drawing.Color.Black
         Me.cboRasterModus_Raster.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(248, 248, 248)
         Me.cboRasterModus_Raster.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboRasterModus_Raster.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBoxDropDownList
+        Me.cboRasterModus_Raster.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboRasterModus_Raster.Value = ""
         Me.cboRasterModus_Raster.ValueMember = ""
         '
@@ -1820,7 +1820,7 @@ Partial Class frmAssiExportShape
         Me.cboRasterGenauigkeit_Raster.ButtonTabStop = False
         Me.cboRasterGenauigkeit_Raster.ButtonToolTip = ""
         Me.cboRasterGenauigkeit_Raster.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboRasterGenauigkeit_Raster.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Warning
+        Me.cboRasterGenauigkeit_Raster.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboRasterGenauigkeit_Raster.ContextMenuInt = Nothing
         Me.cboRasterGenauigkeit_Raster.DisplayMember = ""
         Me.cboRasterGenauigkeit_Raster.DisplayText = ""
@@ -1867,7 +1867,7 @@ Partial Class frmAssiExportShape
         Me.cboRasterGenauigkeit_Raster.TextColor = System.Drawing.Color.Black
         Me.cboRasterGenauigkeit_Raster.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(248, 248, 248)
         Me.cboRasterGenauigkeit_Raster.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboRasterGenauigkeit_Raster.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBoxDropDownList
+        Me.cboRasterGenauigkeit_Raster.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboRasterGenauigkeit_Raster.Value = ""
         Me.cboRasterGenauigkeit_Raster.ValueMember = ""
         '
@@ -1885,7 +1885,7 @@ Partial Class frmAssiExportShape
         Me.cboRaster_Raster.ButtonTabStop = False
         Me.cboRaster_Raster.ButtonToolTip = ""
         Me.cboRaster_Raster.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboRaster_Raster.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Warning
+        Me.cboRaster_Raster.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboRaster_Raster.ContextMenuInt = Nothing
         Me.cboRaster_Raster.DisplayMember = ""
         Me.cboRaster_Raster.DisplayText = ""
@@ -1932,7 +1932,7 @@ Partial Class frmAssiExportShape
         Me.cboRaster_Raster.TextColor = System.Drawing.Color.Black
         Me.cboRaster_Raster.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(248, 248, 248)
         Me.cboRaster_Raster.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboRaster_Raster.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBoxDropDownList
+        Me.cboRaster_Raster.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboRaster_Raster.Value = ""
         Me.cboRaster_Raster.ValueMember = ""
         '
@@ -2026,7 +2026,7 @@ Partial Class frmAssiExportShape
         Me.cboRasterGenauigkeit_Beobachtungen.ButtonTabStop = False
         Me.cboRasterGenauigkeit_Beobachtungen.ButtonToolTip = ""
         Me.cboRasterGenauigkeit_Beobachtungen.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboRasterGenauigkeit_Beobachtungen.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Warning
+        Me.cboRasterGenauigkeit_Beobachtungen.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboRasterGenauigkeit_Beobachtungen.ContextMenuInt = Nothing
         Me.cboRasterGenauigkeit_Beobachtungen.DisplayMember = ""
         Me.cboRasterGenauigkeit_Beobachtungen.DisplayText = ""
@@ -2073,7 +2073,7 @@ Partial Class frmAssiExportShape
         Me.cboRasterGenauigkeit_Beobachtungen.TextColor = System.Drawing.Color.Black
         Me.cboRasterGenauigkeit_Beobachtungen.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(248, 248, 248)
         Me.cboRasterGenauigkeit_Beobachtungen.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboRasterGenauigkeit_Beobachtungen.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBoxDropDownList
+        Me.cboRasterGenauigkeit_Beobachtungen.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboRasterGenauigkeit_Beobachtungen.Value = ""
         Me.cboRasterGenauigkeit_Beobachtungen.ValueMember = ""
         '
@@ -2144,7 +2144,7 @@ Partial Class frmAssiExportShape
         Me.txtJahrSamson.ButtonTabStop = False
         Me.txtJahrSamson.ButtonToolTip = ""
         Me.txtJahrSamson.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtJahrSamson.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Warning
+        Me.txtJahrSamson.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtJahrSamson.ContextMenuInt = Nothing
         Me.txtJahrSamson.DisplayMember = ""
         Me.txtJahrSamson.DisplayText = ""

@@ -205,7 +205,7 @@ Partial Class frmAssiExportTable
         Me.txtDescription.ButtonTabStop = False
         Me.txtDescription.ButtonToolTip = ""
         Me.txtDescription.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtDescription.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckDisplayTextOrValueOrDisplayMember
+        Me.txtDescription.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtDescription.ContextMenuInt = Nothing
         Me.txtDescription.DisplayMember = ""
         Me.txtDescription.DisplayText = ""
@@ -252,7 +252,7 @@ Partial Class frmAssiExportTable
         Me.txtDescription.TextColor = System.Drawing.Color.Black
         Me.txtDescription.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtDescription.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtDescription.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textfeld
+        Me.txtDescription.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtDescription.Value = ""
         Me.txtDescription.ValueMember = ""
         '
@@ -271,7 +271,7 @@ Partial Class frmAssiExportTable
         Me.txtEMail.ButtonTabStop = False
         Me.txtEMail.ButtonToolTip = ""
         Me.txtEMail.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtEMail.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckDisplayTextOrValueOrDisplayMember
+        Me.txtEMail.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtEMail.ContextMenuInt = Nothing
         Me.txtEMail.DisplayMember = ""
         Me.txtEMail.DisplayText = ""
@@ -318,7 +318,7 @@ Partial Class frmAssiExportTable
         Me.txtEMail.TextColor = System.Drawing.Color.Black
         Me.txtEMail.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtEMail.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtEMail.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textfeld
+        Me.txtEMail.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtEMail.Value = ""
         Me.txtEMail.ValueMember = ""
         '
@@ -337,7 +337,7 @@ Partial Class frmAssiExportTable
         Me.txtUserName.ButtonTabStop = False
         Me.txtUserName.ButtonToolTip = ""
         Me.txtUserName.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtUserName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckDisplayTextOrValueOrDisplayMember
+        Me.txtUserName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtUserName.ContextMenuInt = Nothing
         Me.txtUserName.DisplayMember = ""
         Me.txtUserName.DisplayText = ""
@@ -384,7 +384,7 @@ Partial Class frmAssiExportTable
         Me.txtUserName.TextColor = System.Drawing.Color.Black
         Me.txtUserName.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtUserName.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtUserName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textfeld
+        Me.txtUserName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtUserName.Value = ""
         Me.txtUserName.ValueMember = ""
         '

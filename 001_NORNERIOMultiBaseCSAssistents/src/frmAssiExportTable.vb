@@ -6,7 +6,7 @@ Public Class frmAssiExportTable
     Const cRegistryName As String = "Assistents." & "frmAssiExportTable"
 
     Private _App As clsApplication = Nothing
-    Private _Type As clsEnums.eInterfaceTableType = clsEnums.eInterfaceTableType.ParcelResult
+    Private _Type As clsEnums.eInterfaceTableType = clsEnums.eInterfaceTableType.File_CSV
 
     Public Property Application() As clsApplication
         Get
@@ -73,7 +73,7 @@ Public Class frmAssiExportTable
 
         ' Only ParcelResult replaces the designer headings; any other type keeps them unchanged.
         Select Case Type
-            Case clsEnums.eInterfaceTableType.ParcelResult
+            Case clsEnums.eInterfaceTableType.File_CSV
                 GroupBox1.ValuesPrimary.Heading = "Korrekturliste exportieren"
                 Me.Page_Main.Description = "Legen Sie hier die Exportoptionen fest."
                 Me.Page_Main.Title = "Korrekturliste exportieren"

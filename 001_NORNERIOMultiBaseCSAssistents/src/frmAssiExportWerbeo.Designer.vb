@@ -333,12 +333,12 @@ Partial Class frmAssiExportWerbeo
         Me.txtPassword.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtPassword.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtPassword.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtPassword.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.KeinBild
+        Me.txtPassword.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtPassword.ButtonImageUser = Nothing
         Me.txtPassword.ButtonTabStop = False
         Me.txtPassword.ButtonToolTip = "Kennwort anzeigen"
         Me.txtPassword.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtPassword.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Standard
+        Me.txtPassword.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtPassword.ContextMenuInt = Nothing
         Me.txtPassword.DisplayMember = ""
         Me.txtPassword.DisplayText = ""
@@ -385,7 +385,7 @@ Partial Class frmAssiExportWerbeo
         Me.txtPassword.TextColor = System.Drawing.Color.Black
         Me.txtPassword.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtPassword.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtPassword.Type = NORNERIO.Standard.Controls.Eingabe.eType.Kennwort
+        Me.txtPassword.Type = NORNERIO.Standard.Controls.Eingabe.eType.Password
         Me.txtPassword.Value = ""
         Me.txtPassword.ValueMember = ""
         '
@@ -399,12 +399,12 @@ Partial Class frmAssiExportWerbeo
         Me.txtBenutzername.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBenutzername.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBenutzername.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBenutzername.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.KeinBild
+        Me.txtBenutzername.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtBenutzername.ButtonImageUser = Nothing
         Me.txtBenutzername.ButtonTabStop = False
         Me.txtBenutzername.ButtonToolTip = ""
         Me.txtBenutzername.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBenutzername.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Standard
+        Me.txtBenutzername.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtBenutzername.ContextMenuInt = Nothing
         Me.txtBenutzername.DisplayMember = ""
         Me.txtBenutzername.DisplayText = ""
@@ -451,7 +451,7 @@ Partial Class frmAssiExportWerbeo
         Me.txtBenutzername.TextColor = System.Drawing.Color.Black
         Me.txtBenutzername.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBenutzername.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtBenutzername.Type = NORNERIO.Standard.Controls.Eingabe.eType.Email
+        Me.txtBenutzername.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBenutzername.Value = ""
         Me.txtBenutzername.ValueMember = ""
         '
@@ -525,12 +525,12 @@ Partial Class frmAssiExportWerbeo
         Me.txtSurvey.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtSurvey.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtSurvey.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtSurvey.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.KeinBild
+        Me.txtSurvey.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtSurvey.ButtonImageUser = Nothing
         Me.txtSurvey.ButtonTabStop = False
         Me.txtSurvey.ButtonToolTip = ""
         Me.txtSurvey.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtSurvey.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Standard
+        Me.txtSurvey.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtSurvey.ContextMenuInt = Nothing
         Me.txtSurvey.DisplayMember = ""
         Me.txtSurvey.DisplayText = ""
@@ -577,7 +577,7 @@ Partial Class frmAssiExportWerbeo
         Me.txtSurvey.TextColor = System.Drawing.Color.Black
         Me.txtSurvey.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtSurvey.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtSurvey.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text_1
+        Me.txtSurvey.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtSurvey.Value = ""
         Me.txtSurvey.ValueMember = ""
         '
@@ -591,12 +591,12 @@ Partial Class frmAssiExportWerbeo
         Me.txtPortal.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtPortal.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtPortal.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtPortal.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.KeinBild
+        Me.txtPortal.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtPortal.ButtonImageUser = Nothing
         Me.txtPortal.ButtonTabStop = False
         Me.txtPortal.ButtonToolTip = ""
         Me.txtPortal.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtPortal.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Standard
+        Me.txtPortal.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtPortal.ContextMenuInt = Nothing
         Me.txtPortal.DisplayMember = ""
         Me.txtPortal.DisplayText = ""
@@ -643,7 +643,7 @@ Partial Class frmAssiExportWerbeo
         Me.txtPortal.TextColor = System.Drawing.Color.Black
         Me.txtPortal.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtPortal.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtPortal.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text_1
+        Me.txtPortal.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtPortal.Value = ""
         Me.txtPortal.ValueMember = ""
         '

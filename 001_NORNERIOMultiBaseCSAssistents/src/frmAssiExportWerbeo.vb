@@ -139,9 +139,9 @@ Public Class frmAssiExportWerbeo
     Public ReadOnly Property DataSourceModus As clsEnums.eDataSourceMode
         Get
             If optDataBase.Checked = True Then
-                Return clsEnums.eDataSourceMode.gesamtedatenbank
+                Return clsEnums.eDataSourceMode.DataBase
             Else
-                Return clsEnums.eDataSourceMode.aktuellerfilter
+                Return clsEnums.eDataSourceMode.ActiveFilter
             End If
         End Get
     End Property
@@ -282,7 +282,7 @@ Public Class frmAssiExportWerbeo
         ' answer. Any answer other than Yes keeps the wizard open.
         For Each Art In ArtMapping
             If Art.Value = 0 Then
-                If _App.ShowTaskDialog(Me, _App.Version.AppTitle, "Fehlende Artenzuordnung", 65535, "In Ihrer Artenzuordnung sind Arten vorhanden, für die keine Zuordnung zum Portal WerBeo festgelegt wurde." & ControlChars.NewLine & ControlChars.NewLine & "Möchten Sie den Export ohne diese Artenzuordnung vornehmen?", 6, "", 250, "", 65533) <> NORNERIO.Standard.Components.clsGlobalFunctions.AKTaskDialogCommonButtons.btnYes Then
+                If _App.ShowTaskDialog(Me, _App.Version.AppTitle, "Fehlende Artenzuordnung", 65535, "In Ihrer Artenzuordnung sind Arten vorhanden, für die keine Zuordnung zum Portal WerBeo festgelegt wurde." & ControlChars.NewLine & ControlChars.NewLine & "Möchten Sie den Export ohne diese Artenzuordnung vornehmen?", 6, "", 250, "", 65533) <> NORNERIO.Standard.Components.clsGlobalFunctions.AKTaskDialogCommonButtons.Yes Then
                     e.Cancel = True
                 End If
                 Exit For
@@ -606,7 +606,7 @@ Public Class frmAssiExportWerbeo
 
         Select Case Me.DataSourceModus
 
-            Case clsEnums.eDataSourceMode.gesamtedatenbank
+            Case clsEnums.eDataSourceMode.DataBase
 
                 dsValue = _App.Database.GetDataset("SELECT DISTINCT(ID_Art) AS ID_Art FROM tblDaten")
 
@@ -670,7 +670,7 @@ Public Class frmAssiExportWerbeo
         Surveys = Rest.GetSurveys(ID_Portal)
 
         If Surveys.Count = 0 Then
-            MsgBox("Es können keine Projekte von der Plattform WerBeo abgerufen werden.", CType(MsgBoxStyle.Exclamation + MsgBoxStyle.Ok, MsgBoxStyle), _App.Version.AppTitle)
+            MsgBox("Es können keine Projekte von der Plattform WerBeo abgerufen werden.", CType(MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, MsgBoxStyle), _App.Version.AppTitle)
             Exit Sub
         End If
 
@@ -955,7 +955,7 @@ Public Class frmAssiExportWerbeo
     End Sub
 
     Private Sub WizardControl_Help(ByVal sender As Object, ByVal e As EventArgs) Handles WizardControl.Help
-        _App?.System?.ShowHelp(clsEnums.eHelpContext.Assistenten_Exportassistent, "")
+        _App?.System?.ShowHelp(clsEnums.eHelpContext.Exportfunktionen, "")
     End Sub
 
     Private Sub frmAssiExportWerbeo_HelpButtonClicked(sender As Object, e As CancelEventArgs) Handles Me.HelpButtonClicked

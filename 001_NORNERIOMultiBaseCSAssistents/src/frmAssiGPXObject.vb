@@ -25,7 +25,7 @@ Public Class frmAssiGPXObject
     ''' </summary>
     Public ReadOnly Property EPSG() As clsCoordinateSystem.eKnownEPSGSystems
         Get
-            Return clsCoordinateSystem.eKnownEPSGSystems.WGS84
+            Return clsCoordinateSystem.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84
         End Get
     End Property
     Public ReadOnly Property GPXFile() As String

@@ -127,7 +127,7 @@ Partial Public Class frmAssiHabidesExport
         Try
             Cancel = False
             sFileName = txtFileName.Value
-            DialogType = Eingabe.eDialogType.eSaveFile
+            DialogType = Eingabe.eDialogType.SaveFileDialog
             Title = "Habides-XML-Datei exportieren ..."
             FileFilter = "Extensible Markup Language-Datei (*.xml)|*.xml"
             FilterIndex = 1

@@ -265,8 +265,8 @@ Partial Public Class frmAssiHerausgabe
 
         ' WGS84 is only the starting value. CheckShapeFile replaces the filter system once a file
         ' is accepted.
-        cboEPSGFilterShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.WGS84
-        cboEPSGExport.EPSG = clsCoordinateSystems.eKnownEPSGSystems.WGS84
+        cboEPSGFilterShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84
+        cboEPSGExport.EPSG = clsCoordinateSystems.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84
 
         With cboMinTolerance
             ' The tolerance list keeps the order set by ID_Sort. The default is chosen by its
@@ -421,7 +421,7 @@ Partial Public Class frmAssiHerausgabe
             Return False
         End If
 
-        Shape = clsFunctions.OpenShapeFile(ShapeFilePath)
+        Shape = NORNERIO.Standard.GIS.clsFunctions.OpenShapeFile(ShapeFilePath)
         ' Only polygon shapefiles can define a search area. A file that fails to open or has
         ' another geometry type is rejected.
         If Shape Is Nothing OrElse Shape.FeatureType <> FeatureType.Polygon Then
@@ -446,7 +446,7 @@ Partial Public Class frmAssiHerausgabe
             ' PD_GK3_83, and 6,000,000 or more selects ETRS89_UTM33_zEN. A projected layer whose
             ' centre is below 180 would be wrongly taken as WGS84.
             If dblCenterPoint < 180 Then
-                cboEPSGFilterShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.WGS84
+                cboEPSGFilterShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84
             ElseIf dblCenterPoint < 3000000 Then
                 cboEPSGFilterShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.PD_GK2_83
             ElseIf dblCenterPoint < 4000000 Then

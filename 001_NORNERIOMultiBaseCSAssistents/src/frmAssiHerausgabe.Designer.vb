@@ -359,12 +359,12 @@ Partial Class frmAssiHerausgabe
         Me.cboModus.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboModus.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboModus.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboModus.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.kein
+        Me.cboModus.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboModus.ButtonImageUser = Nothing
         Me.cboModus.ButtonTabStop = False
         Me.cboModus.ButtonToolTip = ""
         Me.cboModus.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboModus.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Undefiniert
+        Me.cboModus.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboModus.ContextMenuInt = Nothing
         Me.cboModus.DisplayMember = ""
         Me.cboModus.DisplayText = ""
@@ -407,7 +407,7 @@ Partial Class frmAssiHerausgabe
         Me.cboModus.TextColor = System.Drawing.Color.Black
         Me.cboModus.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboModus.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboModus.Type = NORNERIO.Standard.Controls.Eingabe.eType.OptionInt
+        Me.cboModus.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.cboModus.Value = ""
         Me.cboModus.ValueMember = ""
         '
@@ -477,12 +477,12 @@ Partial Class frmAssiHerausgabe
         Me.cboMTBQ.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboMTBQ.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboMTBQ.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboMTBQ.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.kein
+        Me.cboMTBQ.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboMTBQ.ButtonImageUser = Nothing
         Me.cboMTBQ.ButtonTabStop = False
         Me.cboMTBQ.ButtonToolTip = ""
         Me.cboMTBQ.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboMTBQ.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Undefiniert
+        Me.cboMTBQ.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboMTBQ.ContextMenuInt = Nothing
         Me.cboMTBQ.DisplayMember = ""
         Me.cboMTBQ.DisplayText = ""
@@ -524,7 +524,7 @@ Partial Class frmAssiHerausgabe
         Me.cboMTBQ.TextColor = System.Drawing.Color.Black
         Me.cboMTBQ.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboMTBQ.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboMTBQ.Type = NORNERIO.Standard.Controls.Eingabe.eType.OptionInt
+        Me.cboMTBQ.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.cboMTBQ.Value = ""
         Me.cboMTBQ.ValueMember = ""
         '
@@ -536,12 +536,12 @@ Partial Class frmAssiHerausgabe
         Me.txtMTB.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtMTB.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtMTB.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtMTB.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.kein
+        Me.txtMTB.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtMTB.ButtonImageUser = Nothing
         Me.txtMTB.ButtonTabStop = False
         Me.txtMTB.ButtonToolTip = ""
         Me.txtMTB.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtMTB.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Undefiniert
+        Me.txtMTB.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtMTB.ContextMenuInt = Nothing
         Me.txtMTB.DisplayMember = ""
         Me.txtMTB.DisplayText = ""
@@ -583,7 +583,7 @@ Partial Class frmAssiHerausgabe
         Me.txtMTB.TextColor = System.Drawing.Color.Black
         Me.txtMTB.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtMTB.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtMTB.Type = NORNERIO.Standard.Controls.Eingabe.eType.ReellInt
+        Me.txtMTB.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtMTB.Value = ""
         Me.txtMTB.ValueMember = ""
         '
@@ -876,12 +876,12 @@ Partial Class frmAssiHerausgabe
         Me.txtShapeFile.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtShapeFile.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtShapeFile.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtShapeFile.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.kein
+        Me.txtShapeFile.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtShapeFile.ButtonImageUser = Nothing
         Me.txtShapeFile.ButtonTabStop = False
         Me.txtShapeFile.ButtonToolTip = "Shape-Datei öffnen"
         Me.txtShapeFile.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtShapeFile.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Undefiniert
+        Me.txtShapeFile.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtShapeFile.ContextMenuInt = Nothing
         Me.txtShapeFile.DisplayMember = ""
         Me.txtShapeFile.DisplayText = ""
@@ -923,7 +923,7 @@ Partial Class frmAssiHerausgabe
         Me.txtShapeFile.TextColor = System.Drawing.Color.Black
         Me.txtShapeFile.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtShapeFile.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtShapeFile.Type = NORNERIO.Standard.Controls.Eingabe.eType.ReellInt
+        Me.txtShapeFile.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtShapeFile.Value = ""
         Me.txtShapeFile.ValueMember = ""
         '
@@ -999,12 +999,12 @@ Partial Class frmAssiHerausgabe
         Me.cboShapeField.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboShapeField.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboShapeField.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboShapeField.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.kein
+        Me.cboShapeField.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboShapeField.ButtonImageUser = Nothing
         Me.cboShapeField.ButtonTabStop = False
         Me.cboShapeField.ButtonToolTip = ""
         Me.cboShapeField.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboShapeField.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Undefiniert
+        Me.cboShapeField.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboShapeField.ContextMenuInt = Nothing
         Me.cboShapeField.DisplayMember = ""
         Me.cboShapeField.DisplayText = ""
@@ -1046,7 +1046,7 @@ Partial Class frmAssiHerausgabe
         Me.cboShapeField.TextColor = System.Drawing.Color.Black
         Me.cboShapeField.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboShapeField.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboShapeField.Type = NORNERIO.Standard.Controls.Eingabe.eType.OptionInt
+        Me.cboShapeField.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.cboShapeField.Value = ""
         Me.cboShapeField.ValueMember = ""
         '
@@ -1058,12 +1058,12 @@ Partial Class frmAssiHerausgabe
         Me.cboShapeValue.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboShapeValue.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboShapeValue.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboShapeValue.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.kein
+        Me.cboShapeValue.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboShapeValue.ButtonImageUser = Nothing
         Me.cboShapeValue.ButtonTabStop = False
         Me.cboShapeValue.ButtonToolTip = ""
         Me.cboShapeValue.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboShapeValue.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Undefiniert
+        Me.cboShapeValue.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboShapeValue.ContextMenuInt = Nothing
         Me.cboShapeValue.DisplayMember = ""
         Me.cboShapeValue.DisplayText = ""
@@ -1105,7 +1105,7 @@ Partial Class frmAssiHerausgabe
         Me.cboShapeValue.TextColor = System.Drawing.Color.Black
         Me.cboShapeValue.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboShapeValue.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboShapeValue.Type = NORNERIO.Standard.Controls.Eingabe.eType.OptionInt
+        Me.cboShapeValue.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.cboShapeValue.Value = ""
         Me.cboShapeValue.ValueMember = ""
         '
@@ -1260,12 +1260,12 @@ Partial Class frmAssiHerausgabe
         Me.cboBuffer.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboBuffer.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboBuffer.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboBuffer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.kein
+        Me.cboBuffer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboBuffer.ButtonImageUser = Nothing
         Me.cboBuffer.ButtonTabStop = False
         Me.cboBuffer.ButtonToolTip = ""
         Me.cboBuffer.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboBuffer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Undefiniert
+        Me.cboBuffer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboBuffer.ContextMenuInt = Nothing
         Me.cboBuffer.DisplayMember = ""
         Me.cboBuffer.DisplayText = ""
@@ -1307,7 +1307,7 @@ Partial Class frmAssiHerausgabe
         Me.cboBuffer.TextColor = System.Drawing.Color.Black
         Me.cboBuffer.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboBuffer.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboBuffer.Type = NORNERIO.Standard.Controls.Eingabe.eType.OptionReell
+        Me.cboBuffer.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.cboBuffer.Value = ""
         Me.cboBuffer.ValueMember = ""
         '
@@ -1514,12 +1514,12 @@ Partial Class frmAssiHerausgabe
         Me.cboArtenModus.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboArtenModus.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboArtenModus.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboArtenModus.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.kein
+        Me.cboArtenModus.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboArtenModus.ButtonImageUser = Nothing
         Me.cboArtenModus.ButtonTabStop = False
         Me.cboArtenModus.ButtonToolTip = ""
         Me.cboArtenModus.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboArtenModus.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Undefiniert
+        Me.cboArtenModus.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboArtenModus.ContextMenuInt = Nothing
         Me.cboArtenModus.DisplayMember = ""
         Me.cboArtenModus.DisplayText = ""
@@ -1562,7 +1562,7 @@ Partial Class frmAssiHerausgabe
         Me.cboArtenModus.TextColor = System.Drawing.Color.Black
         Me.cboArtenModus.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboArtenModus.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboArtenModus.Type = NORNERIO.Standard.Controls.Eingabe.eType.OptionInt
+        Me.cboArtenModus.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.cboArtenModus.Value = ""
         Me.cboArtenModus.ValueMember = ""
         '
@@ -1777,12 +1777,12 @@ Partial Class frmAssiHerausgabe
         Me.txtEndJahr.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtEndJahr.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtEndJahr.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtEndJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.kein
+        Me.txtEndJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtEndJahr.ButtonImageUser = Nothing
         Me.txtEndJahr.ButtonTabStop = False
         Me.txtEndJahr.ButtonToolTip = ""
         Me.txtEndJahr.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtEndJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Undefiniert
+        Me.txtEndJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtEndJahr.ContextMenuInt = Nothing
         Me.txtEndJahr.DisplayMember = ""
         Me.txtEndJahr.DisplayText = ""
@@ -1824,7 +1824,7 @@ Partial Class frmAssiHerausgabe
         Me.txtEndJahr.TextColor = System.Drawing.Color.Black
         Me.txtEndJahr.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtEndJahr.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtEndJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.ReellInt
+        Me.txtEndJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtEndJahr.Value = ""
         Me.txtEndJahr.ValueMember = ""
         '
@@ -1836,12 +1836,12 @@ Partial Class frmAssiHerausgabe
         Me.txtStartJahr.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtStartJahr.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtStartJahr.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtStartJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.kein
+        Me.txtStartJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtStartJahr.ButtonImageUser = Nothing
         Me.txtStartJahr.ButtonTabStop = False
         Me.txtStartJahr.ButtonToolTip = ""
         Me.txtStartJahr.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtStartJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Undefiniert
+        Me.txtStartJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtStartJahr.ContextMenuInt = Nothing
         Me.txtStartJahr.DisplayMember = ""
         Me.txtStartJahr.DisplayText = ""
@@ -1883,7 +1883,7 @@ Partial Class frmAssiHerausgabe
         Me.txtStartJahr.TextColor = System.Drawing.Color.Black
         Me.txtStartJahr.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtStartJahr.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtStartJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.ReellInt
+        Me.txtStartJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtStartJahr.Value = ""
         Me.txtStartJahr.ValueMember = ""
         '
@@ -1895,12 +1895,12 @@ Partial Class frmAssiHerausgabe
         Me.cboMinTolerance.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboMinTolerance.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboMinTolerance.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboMinTolerance.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.kein
+        Me.cboMinTolerance.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboMinTolerance.ButtonImageUser = Nothing
         Me.cboMinTolerance.ButtonTabStop = False
         Me.cboMinTolerance.ButtonToolTip = ""
         Me.cboMinTolerance.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboMinTolerance.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Undefiniert
+        Me.cboMinTolerance.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboMinTolerance.ContextMenuInt = Nothing
         Me.cboMinTolerance.DisplayMember = ""
         Me.cboMinTolerance.DisplayText = ""
@@ -1942,7 +1942,7 @@ Partial Class frmAssiHerausgabe
         Me.cboMinTolerance.TextColor = System.Drawing.Color.Black
         Me.cboMinTolerance.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboMinTolerance.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboMinTolerance.Type = NORNERIO.Standard.Controls.Eingabe.eType.OptionInt
+        Me.cboMinTolerance.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.cboMinTolerance.Value = ""
         Me.cboMinTolerance.ValueMember = ""
         '
@@ -2000,12 +2000,12 @@ Partial Class frmAssiHerausgabe
         Me.txtStartJahrFFH.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtStartJahrFFH.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtStartJahrFFH.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtStartJahrFFH.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.kein
+        Me.txtStartJahrFFH.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtStartJahrFFH.ButtonImageUser = Nothing
         Me.txtStartJahrFFH.ButtonTabStop = False
         Me.txtStartJahrFFH.ButtonToolTip = ""
         Me.txtStartJahrFFH.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtStartJahrFFH.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Undefiniert
+        Me.txtStartJahrFFH.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtStartJahrFFH.ContextMenuInt = Nothing
         Me.txtStartJahrFFH.DisplayMember = ""
         Me.txtStartJahrFFH.DisplayText = ""
@@ -2047,7 +2047,7 @@ Partial Class frmAssiHerausgabe
         Me.txtStartJahrFFH.TextColor = System.Drawing.Color.Black
         Me.txtStartJahrFFH.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtStartJahrFFH.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtStartJahrFFH.Type = NORNERIO.Standard.Controls.Eingabe.eType.ReellInt
+        Me.txtStartJahrFFH.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtStartJahrFFH.Value = ""
         Me.txtStartJahrFFH.ValueMember = ""
         '
@@ -2059,12 +2059,12 @@ Partial Class frmAssiHerausgabe
         Me.txtEndJahrFFH.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtEndJahrFFH.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtEndJahrFFH.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtEndJahrFFH.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.kein
+        Me.txtEndJahrFFH.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtEndJahrFFH.ButtonImageUser = Nothing
         Me.txtEndJahrFFH.ButtonTabStop = False
         Me.txtEndJahrFFH.ButtonToolTip = ""
         Me.txtEndJahrFFH.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtEndJahrFFH.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Undefiniert
+        Me.txtEndJahrFFH.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtEndJahrFFH.ContextMenuInt = Nothing
         Me.txtEndJahrFFH.DisplayMember = ""
         Me.txtEndJahrFFH.DisplayText = ""
@@ -2106,7 +2106,7 @@ Partial Class frmAssiHerausgabe
         Me.txtEndJahrFFH.TextColor = System.Drawing.Color.Black
         Me.txtEndJahrFFH.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtEndJahrFFH.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtEndJahrFFH.Type = NORNERIO.Standard.Controls.Eingabe.eType.ReellInt
+        Me.txtEndJahrFFH.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtEndJahrFFH.Value = ""
         Me.txtEndJahrFFH.ValueMember = ""
         '
@@ -2236,12 +2236,12 @@ Partial Class frmAssiHerausgabe
         Me.txtAusgabePath.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAusgabePath.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAusgabePath.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAusgabePath.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.kein
+        Me.txtAusgabePath.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAusgabePath.ButtonImageUser = Nothing
         Me.txtAusgabePath.ButtonTabStop = False
         Me.txtAusgabePath.ButtonToolTip = "Ausgabepfad festlegen"
         Me.txtAusgabePath.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAusgabePath.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Undefiniert
+        Me.txtAusgabePath.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAusgabePath.ContextMenuInt = Nothing
         Me.txtAusgabePath.DisplayMember = ""
         Me.txtAusgabePath.DisplayText = ""
@@ -2284,7 +2284,7 @@ Partial Class frmAssiHerausgabe
         Me.txtAusgabePath.TextColor = System.Drawing.Color.Black
         Me.txtAusgabePath.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAusgabePath.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtAusgabePath.Type = NORNERIO.Standard.Controls.Eingabe.eType.ReellInt
+        Me.txtAusgabePath.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAusgabePath.Value = ""
         Me.txtAusgabePath.ValueMember = ""
         '

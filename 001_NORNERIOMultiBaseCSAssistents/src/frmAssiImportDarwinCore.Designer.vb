@@ -247,12 +247,12 @@ Partial Class frmAssiImportDarwinCore
         Me.txtFileName.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtFileName.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtFileName.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtFileName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Punkte
+        Me.txtFileName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtFileName.ButtonImageUser = Nothing
         Me.txtFileName.ButtonTabStop = False
         Me.txtFileName.ButtonToolTip = ""
         Me.txtFileName.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtFileName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.AllChecked
+        Me.txtFileName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtFileName.ContextMenuInt = Nothing
         Me.txtFileName.DisplayMember = ""
         Me.txtFileName.DisplayText = ""
@@ -299,7 +299,7 @@ Partial Class frmAssiImportDarwinCore
         Me.txtFileName.TextColor = System.Drawing.Color.Black
         Me.txtFileName.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtFileName.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtFileName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Button
+        Me.txtFileName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtFileName.Value = ""
         Me.txtFileName.ValueMember = ""
         '
@@ -359,12 +359,12 @@ Partial Class frmAssiImportDarwinCore
         Me.txt_FieldName_Art.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txt_FieldName_Art.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txt_FieldName_Art.BackGroundColor = System.Drawing.Color.Empty
-        Me.txt_FieldName_Art.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Punkte
+        Me.txt_FieldName_Art.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txt_FieldName_Art.ButtonImageUser = Nothing
         Me.txt_FieldName_Art.ButtonTabStop = False
         Me.txt_FieldName_Art.ButtonToolTip = "Werte anzeigen"
         Me.txt_FieldName_Art.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txt_FieldName_Art.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.AllChecked
+        Me.txt_FieldName_Art.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txt_FieldName_Art.ContextMenuInt = Nothing
         Me.txt_FieldName_Art.DisplayMember = ""
         Me.txt_FieldName_Art.DisplayText = ""
@@ -411,7 +411,7 @@ Partial Class frmAssiImportDarwinCore
         Me.txt_FieldName_Art.TextColor = System.Drawing.Color.Black
         Me.txt_FieldName_Art.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txt_FieldName_Art.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txt_FieldName_Art.Type = NORNERIO.Standard.Controls.Eingabe.eType.Combo
+        Me.txt_FieldName_Art.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.txt_FieldName_Art.Value = ""
         Me.txt_FieldName_Art.ValueMember = ""
         '
@@ -493,12 +493,12 @@ Partial Class frmAssiImportDarwinCore
         Me.cboValueMapping.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboValueMapping.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboValueMapping.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboValueMapping.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Punkte
+        Me.cboValueMapping.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.cboValueMapping.ButtonImageUser = Nothing
         Me.cboValueMapping.ButtonTabStop = False
         Me.cboValueMapping.ButtonToolTip = ""
         Me.cboValueMapping.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboValueMapping.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.AllChecked
+        Me.cboValueMapping.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboValueMapping.ContextMenuInt = Nothing
         Me.cboValueMapping.DisplayMember = ""
         Me.cboValueMapping.DisplayText = ""
@@ -545,7 +545,7 @@ Partial Class frmAssiImportDarwinCore
         Me.cboValueMapping.TextColor = System.Drawing.Color.Black
         Me.cboValueMapping.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboValueMapping.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.cboValueMapping.Type = NORNERIO.Standard.Controls.Eingabe.eType.List
+        Me.cboValueMapping.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboValueMapping.Value = ""
         Me.cboValueMapping.ValueMember = ""
         '

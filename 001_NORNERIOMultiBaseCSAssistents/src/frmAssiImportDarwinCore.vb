@@ -262,7 +262,7 @@ Public Class frmAssiImportDarwinCore
 	''' <remarks></remarks>
 	Private Sub WizardControl_Help(ByVal sender As Object, ByVal e As EventArgs) Handles WizardControl.Help
 		If _App Is Nothing Then Exit Sub
-		_App.System.ShowHelp(clsEnums.eHelpContext.ImportDarwinCore, "")
+		_App.System.ShowHelp(clsEnums.eHelpContext.Import_Darwin_Core, "")
 	End Sub
 	''' <summary>
 	''' Hilfebutton des Formulars wurde angeklickt

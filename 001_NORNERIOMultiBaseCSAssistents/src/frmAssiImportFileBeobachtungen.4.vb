@@ -74,32 +74,32 @@ Partial Public Class frmAssiImportFileBeobachtungen
                 ' In feature mode, X and Y come from the geometry, and EPSG, MTB, MTBQ and
                 ' Rasterwert cannot be chosen. These lists are therefore fixed and read-only, and
                 ' only Toleranz is offered the columns.
-                txt_FieldName_X.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboDropDownList
+                txt_FieldName_X.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
                 txt_FieldName_X.Value = "- aus dem Geometrieobjekt -"
                 txt_FieldName_X.IsReadOnly = True
 
                 txt_FieldName_Y.Clear()
-                txt_FieldName_Y.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboDropDownList
+                txt_FieldName_Y.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
                 txt_FieldName_Y.Value = "- aus dem Geometrieobjekt -"
                 txt_FieldName_Y.IsReadOnly = True
 
                 txt_FieldName_EPSG.Clear()
-                txt_FieldName_EPSG.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboDropDownList
+                txt_FieldName_EPSG.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
                 txt_FieldName_EPSG.Value = "- keine Angabe möglich -"
                 txt_FieldName_EPSG.IsReadOnly = True
 
                 txt_FieldName_MTB.Clear()
-                txt_FieldName_MTB.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboDropDownList
+                txt_FieldName_MTB.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
                 txt_FieldName_MTB.Value = "- keine Angabe möglich -"
                 txt_FieldName_MTB.IsReadOnly = True
 
                 txt_FieldName_MTBQ.Clear()
-                txt_FieldName_MTBQ.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboDropDownList
+                txt_FieldName_MTBQ.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
                 txt_FieldName_MTBQ.Value = "- keine Angabe möglich -"
                 txt_FieldName_MTBQ.IsReadOnly = True
 
                 txt_FieldName_Rasterwert.Clear()
-                txt_FieldName_Rasterwert.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboDropDownList
+                txt_FieldName_Rasterwert.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
                 txt_FieldName_Rasterwert.Value = "- keine Angabe möglich -"
                 txt_FieldName_Rasterwert.IsReadOnly = True
 

@@ -303,12 +303,12 @@ Partial Class frmAssiImportFileBeobachtungen
         Me.cboDataTable.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboDataTable.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboDataTable.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboDataTable.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Pfeil_AufAb
+        Me.cboDataTable.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.cboDataTable.ButtonImageUser = Nothing
         Me.cboDataTable.ButtonTabStop = False
         Me.cboDataTable.ButtonToolTip = ""
         Me.cboDataTable.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboDataTable.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Unchecked
+        Me.cboDataTable.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboDataTable.ContextMenuInt = Nothing
         Me.cboDataTable.DisplayMember = ""
         Me.cboDataTable.DisplayText = ""
@@ -355,7 +355,7 @@ Partial Class frmAssiImportFileBeobachtungen
         Me.cboDataTable.TextColor = System.Drawing.Color.Black
         Me.cboDataTable.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboDataTable.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboDataTable.Type = NORNERIO.Standard.Controls.Eingabe.eType.Listenfeld
+        Me.cboDataTable.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboDataTable.Value = ""
         Me.cboDataTable.ValueMember = ""
         '
@@ -369,12 +369,12 @@ Partial Class frmAssiImportFileBeobachtungen
         Me.txtFileName.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtFileName.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtFileName.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtFileName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Pfeil_AufAb
+        Me.txtFileName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtFileName.ButtonImageUser = Nothing
         Me.txtFileName.ButtonTabStop = False
         Me.txtFileName.ButtonToolTip = ""
         Me.txtFileName.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtFileName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Unchecked
+        Me.txtFileName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtFileName.ContextMenuInt = Nothing
         Me.txtFileName.DisplayMember = ""
         Me.txtFileName.DisplayText = ""
@@ -421,7 +421,7 @@ Partial Class frmAssiImportFileBeobachtungen
         Me.txtFileName.TextColor = System.Drawing.Color.Black
         Me.txtFileName.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtFileName.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtFileName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtFileName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtFileName.Value = ""
         Me.txtFileName.ValueMember = ""
         '
@@ -603,12 +603,12 @@ Partial Class frmAssiImportFileBeobachtungen
         Me.txt_FieldName_Rasterwert.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txt_FieldName_Rasterwert.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txt_FieldName_Rasterwert.BackGroundColor = System.Drawing.Color.Empty
-        Me.txt_FieldName_Rasterwert.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Pfeil_AufAb
+        Me.txt_FieldName_Rasterwert.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txt_FieldName_Rasterwert.ButtonImageUser = Nothing
         Me.txt_FieldName_Rasterwert.ButtonTabStop = False
         Me.txt_FieldName_Rasterwert.ButtonToolTip = ""
         Me.txt_FieldName_Rasterwert.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txt_FieldName_Rasterwert.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Unchecked
+        Me.txt_FieldName_Rasterwert.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txt_FieldName_Rasterwert.ContextMenuInt = Nothing
         Me.txt_FieldName_Rasterwert.DisplayMember = ""
         Me.txt_FieldName_Rasterwert.DisplayText = ""
@@ -655,7 +655,7 @@ Partial Class frmAssiImportFileBeobachtungen
         Me.txt_FieldName_Rasterwert.TextColor = System.Drawing.Color.Black
         Me.txt_FieldName_Rasterwert.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txt_FieldName_Rasterwert.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txt_FieldName_Rasterwert.Type = NORNERIO.Standard.Controls.Eingabe.eType.Zahl
+        Me.txt_FieldName_Rasterwert.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txt_FieldName_Rasterwert.Value = ""
         Me.txt_FieldName_Rasterwert.ValueMember = ""
         '
@@ -669,12 +669,12 @@ Partial Class frmAssiImportFileBeobachtungen
         Me.txt_FieldName_MTBQ.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txt_FieldName_MTBQ.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txt_FieldName_MTBQ.BackGroundColor = System.Drawing.Color.Empty
-        Me.txt_FieldName_MTBQ.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Pfeil_AufAb
+        Me.txt_FieldName_MTBQ.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txt_FieldName_MTBQ.ButtonImageUser = Nothing
         Me.txt_FieldName_MTBQ.ButtonTabStop = False
         Me.txt_FieldName_MTBQ.ButtonToolTip = ""
         Me.txt_FieldName_MTBQ.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txt_FieldName_MTBQ.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Unchecked
+        Me.txt_FieldName_MTBQ.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txt_FieldName_MTBQ.ContextMenuInt = Nothing
         Me.txt_FieldName_MTBQ.DisplayMember = ""
         Me.txt_FieldName_MTBQ.DisplayText = ""
@@ -721,7 +721,7 @@ Partial Class frmAssiImportFileBeobachtungen
         Me.txt_FieldName_MTBQ.TextColor = System.Drawing.Color.Black
         Me.txt_FieldName_MTBQ.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txt_FieldName_MTBQ.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txt_FieldName_MTBQ.Type = NORNERIO.Standard.Controls.Eingabe.eType.Zahl
+        Me.txt_FieldName_MTBQ.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txt_FieldName_MTBQ.Value = ""
         Me.txt_FieldName_MTBQ.ValueMember = ""
         '
@@ -735,12 +735,12 @@ Partial Class frmAssiImportFileBeobachtungen
         Me.txt_FieldName_MTB.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txt_FieldName_MTB.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txt_FieldName_MTB.BackGroundColor = System.Drawing.Color.Empty
-        Me.txt_FieldName_MTB.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Pfeil_AufAb
+        Me.txt_FieldName_MTB.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txt_FieldName_MTB.ButtonImageUser = Nothing
         Me.txt_FieldName_MTB.ButtonTabStop = False
         Me.txt_FieldName_MTB.ButtonToolTip = ""
         Me.txt_FieldName_MTB.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txt_FieldName_MTB.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Unchecked
+        Me.txt_FieldName_MTB.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txt_FieldName_MTB.ContextMenuInt = Nothing
         Me.txt_FieldName_MTB.DisplayMember = ""
         Me.txt_FieldName_MTB.DisplayText = ""
@@ -787,7 +787,7 @@ Partial Class frmAssiImportFileBeobachtungen
         Me.txt_FieldName_MTB.TextColor = System.Drawing.Color.Black
         Me.txt_FieldName_MTB.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txt_FieldName_MTB.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txt_FieldName_MTB.Type = NORNERIO.Standard.Controls.Eingabe.eType.Zahl
+        Me.txt_FieldName_MTB.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txt_FieldName_MTB.Value = ""
         Me.txt_FieldName_MTB.ValueMember = ""
         '
@@ -801,12 +801,12 @@ Partial Class frmAssiImportFileBeobachtungen
         Me.txt_FieldName_Toleranz.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txt_FieldName_Toleranz.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txt_FieldName_Toleranz.BackGroundColor = System.Drawing.Color.Empty
-        Me.txt_FieldName_Toleranz.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Pfeil_AufAb
+        Me.txt_FieldName_Toleranz.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txt_FieldName_Toleranz.ButtonImageUser = Nothing
         Me.txt_FieldName_Toleranz.ButtonTabStop = False
         Me.txt_FieldName_Toleranz.ButtonToolTip = ""
         Me.txt_FieldName_Toleranz.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txt_FieldName_Toleranz.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Unchecked
+        Me.txt_FieldName_Toleranz.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txt_FieldName_Toleranz.ContextMenuInt = Nothing
         Me.txt_FieldName_Toleranz.DisplayMember = ""
         Me.txt_FieldName_Toleranz.DisplayText = ""
@@ -853,7 +853,7 @@ Partial Class frmAssiImportFileBeobachtungen
         Me.txt_FieldName_Toleranz.TextColor = System.Drawing.Color.Black
         Me.txt_FieldName_Toleranz.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txt_FieldName_Toleranz.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txt_FieldName_Toleranz.Type = NORNERIO.Standard.Controls.Eingabe.eType.Zahl
+        Me.txt_FieldName_Toleranz.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txt_FieldName_Toleranz.Value = ""
         Me.txt_FieldName_Toleranz.ValueMember = ""
         '
@@ -867,12 +867,12 @@ Partial Class frmAssiImportFileBeobachtungen
         Me.txt_FieldName_EPSG.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txt_FieldName_EPSG.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txt_FieldName_EPSG.BackGroundColor = System.Drawing.Color.Empty
-        Me.txt_FieldName_EPSG.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Pfeil_AufAb
+        Me.txt_FieldName_EPSG.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txt_FieldName_EPSG.ButtonImageUser = Nothing
         Me.txt_FieldName_EPSG.ButtonTabStop = False
         Me.txt_FieldName_EPSG.ButtonToolTip = ""
         Me.txt_FieldName_EPSG.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txt_FieldName_EPSG.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Unchecked
+        Me.txt_FieldName_EPSG.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txt_FieldName_EPSG.ContextMenuInt = Nothing
         Me.txt_FieldName_EPSG.DisplayMember = ""
         Me.txt_FieldName_EPSG.DisplayText = ""
@@ -919,7 +919,7 @@ Partial Class frmAssiImportFileBeobachtungen
         Me.txt_FieldName_EPSG.TextColor = System.Drawing.Color.Black
         Me.txt_FieldName_EPSG.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txt_FieldName_EPSG.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txt_FieldName_EPSG.Type = NORNERIO.Standard.Controls.Eingabe.eType.Zahl
+        Me.txt_FieldName_EPSG.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txt_FieldName_EPSG.Value = ""
         Me.txt_FieldName_EPSG.ValueMember = ""
         '
@@ -933,12 +933,12 @@ Partial Class frmAssiImportFileBeobachtungen
         Me.txt_FieldName_Y.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txt_FieldName_Y.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txt_FieldName_Y.BackGroundColor = System.Drawing.Color.Empty
-        Me.txt_FieldName_Y.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Pfeil_AufAb
+        Me.txt_FieldName_Y.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txt_FieldName_Y.ButtonImageUser = Nothing
         Me.txt_FieldName_Y.ButtonTabStop = False
         Me.txt_FieldName_Y.ButtonToolTip = ""
         Me.txt_FieldName_Y.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txt_FieldName_Y.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Unchecked
+        Me.txt_FieldName_Y.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txt_FieldName_Y.ContextMenuInt = Nothing
         Me.txt_FieldName_Y.DisplayMember = ""
         Me.txt_FieldName_Y.DisplayText = ""
@@ -985,7 +985,7 @@ Partial Class frmAssiImportFileBeobachtungen
         Me.txt_FieldName_Y.TextColor = System.Drawing.Color.Black
         Me.txt_FieldName_Y.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txt_FieldName_Y.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txt_FieldName_Y.Type = NORNERIO.Standard.Controls.Eingabe.eType.Zahl
+        Me.txt_FieldName_Y.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txt_FieldName_Y.Value = ""
         Me.txt_FieldName_Y.ValueMember = ""
         '
@@ -999,12 +999,12 @@ Partial Class frmAssiImportFileBeobachtungen
         Me.txt_FieldName_X.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txt_FieldName_X.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txt_FieldName_X.BackGroundColor = System.Drawing.Color.Empty
-        Me.txt_FieldName_X.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Pfeil_AufAb
+        Me.txt_FieldName_X.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txt_FieldName_X.ButtonImageUser = Nothing
         Me.txt_FieldName_X.ButtonTabStop = False
         Me.txt_FieldName_X.ButtonToolTip = ""
         Me.txt_FieldName_X.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txt_FieldName_X.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Unchecked
+        Me.txt_FieldName_X.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txt_FieldName_X.ContextMenuInt = Nothing
         Me.txt_FieldName_X.DisplayMember = ""
         Me.txt_FieldName_X.DisplayText = ""
@@ -1051,7 +1051,7 @@ Partial Class frmAssiImportFileBeobachtungen
         Me.txt_FieldName_X.TextColor = System.Drawing.Color.Black
         Me.txt_FieldName_X.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txt_FieldName_X.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txt_FieldName_X.Type = NORNERIO.Standard.Controls.Eingabe.eType.Zahl
+        Me.txt_FieldName_X.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txt_FieldName_X.Value = ""
         Me.txt_FieldName_X.ValueMember = ""
         '
@@ -1166,12 +1166,12 @@ Partial Class frmAssiImportFileBeobachtungen
         Me.txt_FieldName_Hoehe.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txt_FieldName_Hoehe.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txt_FieldName_Hoehe.BackGroundColor = System.Drawing.Color.Empty
-        Me.txt_FieldName_Hoehe.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Pfeil_AufAb
+        Me.txt_FieldName_Hoehe.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txt_FieldName_Hoehe.ButtonImageUser = Nothing
         Me.txt_FieldName_Hoehe.ButtonTabStop = False
         Me.txt_FieldName_Hoehe.ButtonToolTip = ""
         Me.txt_FieldName_Hoehe.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txt_FieldName_Hoehe.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Unchecked
+        Me.txt_FieldName_Hoehe.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txt_FieldName_Hoehe.ContextMenuInt = Nothing
         Me.txt_FieldName_Hoehe.DisplayMember = ""
         Me.txt_FieldName_Hoehe.DisplayText = ""
@@ -1218,7 +1218,7 @@ Partial Class frmAssiImportFileBeobachtungen
         Me.txt_FieldName_Hoehe.TextColor = System.Drawing.Color.Black
         Me.txt_FieldName_Hoehe.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txt_FieldName_Hoehe.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txt_FieldName_Hoehe.Type = NORNERIO.Standard.Controls.Eingabe.eType.Zahl
+        Me.txt_FieldName_Hoehe.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txt_FieldName_Hoehe.Value = ""
         Me.txt_FieldName_Hoehe.ValueMember = ""
         '
@@ -1232,12 +1232,12 @@ Partial Class frmAssiImportFileBeobachtungen
         Me.txt_FieldName_Region.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txt_FieldName_Region.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txt_FieldName_Region.BackGroundColor = System.Drawing.Color.Empty
-        Me.txt_FieldName_Region.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Pfeil_AufAb
+        Me.txt_FieldName_Region.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txt_FieldName_Region.ButtonImageUser = Nothing
         Me.txt_FieldName_Region.ButtonTabStop = False
         Me.txt_FieldName_Region.ButtonToolTip = ""
         Me.txt_FieldName_Region.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txt_FieldName_Region.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Unchecked
+        Me.txt_FieldName_Region.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txt_FieldName_Region.ContextMenuInt = Nothing
         Me.txt_FieldName_Region.DisplayMember = ""
         Me.txt_FieldName_Region.DisplayText = ""
@@ -1284,7 +1284,7 @@ Partial Class frmAssiImportFileBeobachtungen
         Me.txt_FieldName_Region.TextColor = System.Drawing.Color.Black
         Me.txt_FieldName_Region.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txt_FieldName_Region.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txt_FieldName_Region.Type = NORNERIO.Standard.Controls.Eingabe.eType.Zahl
+        Me.txt_FieldName_Region.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txt_FieldName_Region.Value = ""
         Me.txt_FieldName_Region.ValueMember = ""
         '
@@ -1298,12 +1298,12 @@ Partial Class frmAssiImportFileBeobachtungen
         Me.txt_FieldName_Biotop.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txt_FieldName_Biotop.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txt_FieldName_Biotop.BackGroundColor = System.Drawing.Color.Empty
-        Me.txt_FieldName_Biotop.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Pfeil_AufAb
+        Me.txt_FieldName_Biotop.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txt_FieldName_Biotop.ButtonImageUser = Nothing
         Me.txt_FieldName_Biotop.ButtonTabStop = False
         Me.txt_FieldName_Biotop.ButtonToolTip = ""
         Me.txt_FieldName_Biotop.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txt_FieldName_Biotop.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Unchecked
+        Me.txt_FieldName_Biotop.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txt_FieldName_Biotop.ContextMenuInt = Nothing
         Me.txt_FieldName_Biotop.DisplayMember = ""
         Me.txt_FieldName_Biotop.DisplayText = ""
@@ -1350,7 +1350,7 @@ Partial Class frmAssiImportFileBeobachtungen
         Me.txt_FieldName_Biotop.TextColor = System.Drawing.Color.Black
         Me.txt_FieldName_Biotop.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txt_FieldName_Biotop.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txt_FieldName_Biotop.Type = NORNERIO.Standard.Controls.Eingabe.eType.Zahl
+        Me.txt_FieldName_Biotop.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txt_FieldName_Biotop.Value = ""
         Me.txt_FieldName_Biotop.ValueMember = ""
         '
@@ -1364,12 +1364,12 @@ Partial Class frmAssiImportFileBeobachtungen
         Me.txt_FieldName_GUID_Ort.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txt_FieldName_GUID_Ort.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txt_FieldName_GUID_Ort.BackGroundColor = System.Drawing.Color.Empty
-        Me.txt_FieldName_GUID_Ort.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Pfeil_AufAb
+        Me.txt_FieldName_GUID_Ort.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txt_FieldName_GUID_Ort.ButtonImageUser = Nothing
         Me.txt_FieldName_GUID_Ort.ButtonTabStop = False
         Me.txt_FieldName_GUID_Ort.ButtonToolTip = ""
         Me.txt_FieldName_GUID_Ort.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txt_FieldName_GUID_Ort.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Unchecked
+        Me.txt_FieldName_GUID_Ort.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txt_FieldName_GUID_Ort.ContextMenuInt = Nothing
         Me.txt_FieldName_GUID_Ort.DisplayMember = ""
         Me.txt_FieldName_GUID_Ort.DisplayText = ""
@@ -1416,7 +1416,7 @@ Partial Class frmAssiImportFileBeobachtungen
         Me.txt_FieldName_GUID_Ort.TextColor = System.Drawing.Color.Black
         Me.txt_FieldName_GUID_Ort.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txt_FieldName_GUID_Ort.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txt_FieldName_GUID_Ort.Type = NORNERIO.Standard.Controls.Eingabe.eType.Zahl
+        Me.txt_FieldName_GUID_Ort.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txt_FieldName_GUID_Ort.Value = ""
         Me.txt_FieldName_GUID_Ort.ValueMember = ""
         '
@@ -1430,12 +1430,12 @@ Partial Class frmAssiImportFileBeobachtungen
         Me.txt_FieldName_OrtsbezeichnungZusatz.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txt_FieldName_OrtsbezeichnungZusatz.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txt_FieldName_OrtsbezeichnungZusatz.BackGroundColor = System.Drawing.Color.Empty
-        Me.txt_FieldName_OrtsbezeichnungZusatz.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Pfeil_AufAb
+        Me.txt_FieldName_OrtsbezeichnungZusatz.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txt_FieldName_OrtsbezeichnungZusatz.ButtonImageUser = Nothing
         Me.txt_FieldName_OrtsbezeichnungZusatz.ButtonTabStop = False
         Me.txt_FieldName_OrtsbezeichnungZusatz.ButtonToolTip = ""
         Me.txt_FieldName_OrtsbezeichnungZusatz.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txt_FieldName_OrtsbezeichnungZusatz.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Unchecked
+        Me.txt_FieldName_OrtsbezeichnungZusatz.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txt_FieldName_OrtsbezeichnungZusatz.ContextMenuInt = Nothing
         Me.txt_FieldName_OrtsbezeichnungZusatz.DisplayMember = ""
         Me.txt_FieldName_OrtsbezeichnungZusatz.DisplayText = ""
@@ -1482,7 +1482,7 @@ Partial Class frmAssiImportFileBeobachtungen
         Me.txt_FieldName_OrtsbezeichnungZusatz.TextColor = System.Drawing.Color.Black
         Me.txt_FieldName_OrtsbezeichnungZusatz.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txt_FieldName_OrtsbezeichnungZusatz.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txt_FieldName_OrtsbezeichnungZusatz.Type = NORNERIO.Standard.Controls.Eingabe.eType.Zahl
+        Me.txt_FieldName_OrtsbezeichnungZusatz.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txt_FieldName_OrtsbezeichnungZusatz.Value = ""
         Me.txt_FieldName_OrtsbezeichnungZusatz.ValueMember = ""
         '
@@ -1496,12 +1496,12 @@ Partial Class frmAssiImportFileBeobachtungen
         Me.txt_FieldName_Ortsbezeichnung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txt_FieldName_Ortsbezeichnung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txt_FieldName_Ortsbezeichnung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txt_FieldName_Ortsbezeichnung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Pfeil_AufAb
+        Me.txt_FieldName_Ortsbezeichnung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txt_FieldName_Ortsbezeichnung.ButtonImageUser = Nothing
         Me.txt_FieldName_Ortsbezeichnung.ButtonTabStop = False
         Me.txt_FieldName_Ortsbezeichnung.ButtonToolTip = ""
         Me.txt_FieldName_Ortsbezeichnung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txt_FieldName_Ortsbezeichnung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Unchecked
+        Me.txt_FieldName_Ortsbezeichnung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txt_FieldName_Ortsbezeichnung.ContextMenuInt = Nothing
         Me.txt_FieldName_Ortsbezeichnung.DisplayMember = ""
         Me.txt_FieldName_Ortsbezeichnung.DisplayText = ""
@@ -1548,7 +1548,7 @@ Partial Class frmAssiImportFileBeobachtungen
         Me.txt_FieldName_Ortsbezeichnung.TextColor = System.Drawing.Color.Black
         Me.txt_FieldName_Ortsbezeichnung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txt_FieldName_Ortsbezeichnung.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txt_FieldName_Ortsbezeichnung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Zahl
+        Me.txt_FieldName_Ortsbezeichnung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txt_FieldName_Ortsbezeichnung.Value = ""
         Me.txt_FieldName_Ortsbezeichnung.ValueMember = ""
         '
@@ -1690,12 +1690,12 @@ Partial Class frmAssiImportFileBeobachtungen
         Me.cboValueMapping.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboValueMapping.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboValueMapping.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboValueMapping.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Pfeil_AufAb
+        Me.cboValueMapping.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.cboValueMapping.ButtonImageUser = Nothing
         Me.cboValueMapping.ButtonTabStop = False
         Me.cboValueMapping.ButtonToolTip = ""
         Me.cboValueMapping.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboValueMapping.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Unchecked
+        Me.cboValueMapping.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboValueMapping.ContextMenuInt = Nothing
         Me.cboValueMapping.DisplayMember = ""
         Me.cboValueMapping.DisplayText = ""
@@ -1742,7 +1742,7 @@ Partial Class frmAssiImportFileBeobachtungen
         Me.cboValueMapping.TextColor = System.Drawing.Color.Black
         Me.cboValueMapping.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboValueMapping.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.cboValueMapping.Type = NORNERIO.Standard.Controls.Eingabe.eType.Listenfeld
+        Me.cboValueMapping.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboValueMapping.Value = ""
         Me.cboValueMapping.ValueMember = ""
         '

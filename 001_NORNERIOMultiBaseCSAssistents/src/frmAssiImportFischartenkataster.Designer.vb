@@ -236,11 +236,11 @@ Partial Class frmAssiImportFischartenkataster
 		Me.txtUDLFile.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
 		Me.txtUDLFile.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
 		Me.txtUDLFile.BackGroundColor = System.Drawing.Color.Empty
-		Me.txtUDLFile.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.OpenDokument
+		Me.txtUDLFile.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
 		Me.txtUDLFile.ButtonTabStop = False
 		Me.txtUDLFile.ButtonToolTip = ""
 		Me.txtUDLFile.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-		Me.txtUDLFile.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.NurCHECKEDprotokollieren
+		Me.txtUDLFile.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
 		Me.txtUDLFile.ContextMenuInt = Nothing
 		Me.txtUDLFile.DisplayMember = ""
 		Me.txtUDLFile.DisplayText = ""
@@ -278,7 +278,7 @@ Partial Class frmAssiImportFischartenkataster
 		Me.txtUDLFile.TextBackColor = System.Drawing.SystemColors.Window
 		Me.txtUDLFile.TextColor = System.Drawing.Color.Black
 		Me.txtUDLFile.TextReadOnlyColor = System.Drawing.Color.Black
-		Me.txtUDLFile.Type = NORNERIO.Standard.Controls.Eingabe.eType.TextAllowChars
+		Me.txtUDLFile.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
 		Me.txtUDLFile.Value = ""
 		Me.txtUDLFile.ValueMember = ""
 		'
@@ -402,11 +402,11 @@ Partial Class frmAssiImportFischartenkataster
 		Me.txtJahr.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
 		Me.txtJahr.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
 		Me.txtJahr.BackGroundColor = System.Drawing.Color.Empty
-		Me.txtJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.OpenDokument
+		Me.txtJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
 		Me.txtJahr.ButtonTabStop = False
 		Me.txtJahr.ButtonToolTip = ""
 		Me.txtJahr.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-		Me.txtJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.NurCHECKEDprotokollieren
+		Me.txtJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
 		Me.txtJahr.ContextMenuInt = Nothing
 		Me.txtJahr.DisplayMember = ""
 		Me.txtJahr.DisplayText = ""
@@ -443,7 +443,7 @@ Partial Class frmAssiImportFischartenkataster
 		Me.txtJahr.TextBackColor = System.Drawing.SystemColors.ControlLightLight
 		Me.txtJahr.TextColor = System.Drawing.Color.Black
 		Me.txtJahr.TextReadOnlyColor = System.Drawing.Color.Black
-		Me.txtJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.Combo
+		Me.txtJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
 		Me.txtJahr.Value = ""
 		Me.txtJahr.ValueMember = ""
 		'
@@ -461,11 +461,11 @@ Partial Class frmAssiImportFischartenkataster
 		Me.txtToleranz.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
 		Me.txtToleranz.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
 		Me.txtToleranz.BackGroundColor = System.Drawing.Color.Empty
-		Me.txtToleranz.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.OpenDokument
+		Me.txtToleranz.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
 		Me.txtToleranz.ButtonTabStop = False
 		Me.txtToleranz.ButtonToolTip = ""
 		Me.txtToleranz.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-		Me.txtToleranz.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.NurCHECKEDprotokollieren
+		Me.txtToleranz.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
 		Me.txtToleranz.ContextMenuInt = Nothing
 		Me.txtToleranz.DisplayMember = ""
 		Me.txtToleranz.DisplayText = ""
@@ -502,7 +502,7 @@ Partial Class frmAssiImportFischartenkataster
 		Me.txtToleranz.TextBackColor = System.Drawing.SystemColors.ControlLightLight
 		Me.txtToleranz.TextColor = System.Drawing.Color.Black
 		Me.txtToleranz.TextReadOnlyColor = System.Drawing.Color.Black
-		Me.txtToleranz.Type = NORNERIO.Standard.Controls.Eingabe.eType.Combo
+		Me.txtToleranz.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
 		Me.txtToleranz.Value = ""
 		Me.txtToleranz.ValueMember = ""
 		'

@@ -68,7 +68,7 @@ Partial Public Class frmAssiImportMBCS
                         End If
                         ' Online sources are always formatted with the Oracle GUID syntax,
                         ' whatever the local database is.
-                        cFilter.Append("(tblDaten.GUID_Herkunft=" & FormatGUID(Filter_GUID_Herkunft, eDBMS.Oracle, ",", True) & ")")
+                        cFilter.Append("(tblDaten.GUID_Herkunft=" & FormatGUID(Filter_GUID_Herkunft, eDBMS.eOracle, ",", True) & ")")
 
                     Case eMBCEImportModus.Dataset
                         If cFilter.Length > 0 Then

@@ -123,13 +123,13 @@ Partial Public Class frmAssiImportMBCS
         ' the general import topic.
         Select Case _ImportModus
             Case eMBCEImportModus.DataBase
-                _App.System.ShowHelp(clsEnums.eHelpContext.ImportDatensaetze, "")
+                _App.System.ShowHelp(clsEnums.eHelpContext.Import_Universal, "")
             Case eMBCEImportModus.Dataset
-                _App.System.ShowHelp(clsEnums.eHelpContext.ImportDatensaetze, "")
+                _App.System.ShowHelp(clsEnums.eHelpContext.Import_Universal, "")
             Case eMBCEImportModus.Online
-                _App.System.ShowHelp(clsEnums.eHelpContext.ImportMBCSOnline, "")
+                _App.System.ShowHelp(clsEnums.eHelpContext.Import_MultiBaseCS_Online_Speicher, "")
             Case Else
-                _App.System.ShowHelp(clsEnums.eHelpContext.ImportDatensaetze, "")
+                _App.System.ShowHelp(clsEnums.eHelpContext.Import_Universal, "")
         End Select
     End Sub
 

@@ -359,12 +359,12 @@ Partial Class frmAssiImportMBCS
         Me.txt_ID_Storage.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txt_ID_Storage.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txt_ID_Storage.BackGroundColor = System.Drawing.Color.Empty
-        Me.txt_ID_Storage.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.NONE
+        Me.txt_ID_Storage.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txt_ID_Storage.ButtonImageUser = Nothing
         Me.txt_ID_Storage.ButtonTabStop = False
         Me.txt_ID_Storage.ButtonToolTip = "Kennwort anzeigen"
         Me.txt_ID_Storage.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txt_ID_Storage.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.DeliverCheckedItems
+        Me.txt_ID_Storage.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txt_ID_Storage.ContextMenuInt = Nothing
         Me.txt_ID_Storage.DisplayMember = ""
         Me.txt_ID_Storage.DisplayText = ""
@@ -411,7 +411,7 @@ Partial Class frmAssiImportMBCS
         Me.txt_ID_Storage.TextColor = System.Drawing.Color.Black
         Me.txt_ID_Storage.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txt_ID_Storage.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txt_ID_Storage.Type = NORNERIO.Standard.Controls.Eingabe.eType.Alphanumerisch
+        Me.txt_ID_Storage.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txt_ID_Storage.Value = ""
         Me.txt_ID_Storage.ValueMember = ""
         '
@@ -425,12 +425,12 @@ Partial Class frmAssiImportMBCS
         Me.txt_Storage_Password.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txt_Storage_Password.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txt_Storage_Password.BackGroundColor = System.Drawing.Color.Empty
-        Me.txt_Storage_Password.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.NONE
+        Me.txt_Storage_Password.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txt_Storage_Password.ButtonImageUser = Nothing
         Me.txt_Storage_Password.ButtonTabStop = False
         Me.txt_Storage_Password.ButtonToolTip = "Kennwort anzeigen"
         Me.txt_Storage_Password.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txt_Storage_Password.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.DeliverCheckedItems
+        Me.txt_Storage_Password.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txt_Storage_Password.ContextMenuInt = Nothing
         Me.txt_Storage_Password.DisplayMember = ""
         Me.txt_Storage_Password.DisplayText = ""
@@ -477,7 +477,7 @@ Partial Class frmAssiImportMBCS
         Me.txt_Storage_Password.TextColor = System.Drawing.Color.Black
         Me.txt_Storage_Password.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txt_Storage_Password.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txt_Storage_Password.Type = NORNERIO.Standard.Controls.Eingabe.eType.Kennwort
+        Me.txt_Storage_Password.Type = NORNERIO.Standard.Controls.Eingabe.eType.Password
         Me.txt_Storage_Password.Value = ""
         Me.txt_Storage_Password.ValueMember = ""
         '

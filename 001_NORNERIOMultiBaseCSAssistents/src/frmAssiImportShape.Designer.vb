@@ -262,12 +262,12 @@ Partial Class frmAssiImportShape
         Me.cboDataTable.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboDataTable.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboDataTable.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboDataTable.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.keinButtonImage
+        Me.cboDataTable.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboDataTable.ButtonImageUser = Nothing
         Me.cboDataTable.ButtonTabStop = false
         Me.cboDataTable.ButtonToolTip = ""
         Me.cboDataTable.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboDataTable.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Text
+        Me.cboDataTable.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboDataTable.ContextMenuInt = Nothing
         Me.cboDataTable.DisplayMember = ""
         Me.cboDataTable.DisplayText = ""
@@ -314,7 +314,7 @@ Partial Class frmAssiImportShape
         Me.cboDataTable.TextColor = System.Drawing.Color.Black
         Me.cboDataTable.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer))
         Me.cboDataTable.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboDataTable.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.cboDataTable.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboDataTable.Value = ""
         Me.cboDataTable.ValueMember = ""
         Me.cboDataTable.Visible = false
@@ -329,12 +329,12 @@ Partial Class frmAssiImportShape
         Me.txtShapeFile.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtShapeFile.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtShapeFile.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtShapeFile.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.keinButtonImage
+        Me.txtShapeFile.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtShapeFile.ButtonImageUser = Nothing
         Me.txtShapeFile.ButtonTabStop = false
         Me.txtShapeFile.ButtonToolTip = ""
         Me.txtShapeFile.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtShapeFile.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Text
+        Me.txtShapeFile.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtShapeFile.ContextMenuInt = Nothing
         Me.txtShapeFile.DisplayMember = ""
         Me.txtShapeFile.DisplayText = ""
@@ -381,7 +381,7 @@ Partial Class frmAssiImportShape
         Me.txtShapeFile.TextColor = System.Drawing.Color.Black
         Me.txtShapeFile.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer))
         Me.txtShapeFile.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtShapeFile.Type = NORNERIO.Standard.Controls.Eingabe.eType.File
+        Me.txtShapeFile.Type = NORNERIO.Standard.Controls.Eingabe.eType.FileOpen
         Me.txtShapeFile.Value = ""
         Me.txtShapeFile.ValueMember = ""
         '
@@ -504,12 +504,12 @@ Partial Class frmAssiImportShape
         Me.cboShapeField_IDOrtFFHBFN.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboShapeField_IDOrtFFHBFN.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboShapeField_IDOrtFFHBFN.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboShapeField_IDOrtFFHBFN.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.keinButtonImage
+        Me.cboShapeField_IDOrtFFHBFN.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboShapeField_IDOrtFFHBFN.ButtonImageUser = Nothing
         Me.cboShapeField_IDOrtFFHBFN.ButtonTabStop = false
         Me.cboShapeField_IDOrtFFHBFN.ButtonToolTip = ""
         Me.cboShapeField_IDOrtFFHBFN.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboShapeField_IDOrtFFHBFN.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Text
+        Me.cboShapeField_IDOrtFFHBFN.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboShapeField_IDOrtFFHBFN.ContextMenuInt = Nothing
         Me.cboShapeField_IDOrtFFHBFN.DisplayMember = ""
         Me.cboShapeField_IDOrtFFHBFN.DisplayText = ""
@@ -556,7 +556,7 @@ Partial Class frmAssiImportShape
         Me.cboShapeField_IDOrtFFHBFN.TextColor = System.Drawing.Color.Black
         Me.cboShapeField_IDOrtFFHBFN.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer))
         Me.cboShapeField_IDOrtFFHBFN.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboShapeField_IDOrtFFHBFN.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.cboShapeField_IDOrtFFHBFN.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboShapeField_IDOrtFFHBFN.Value = ""
         Me.cboShapeField_IDOrtFFHBFN.ValueMember = ""
         '
@@ -570,12 +570,12 @@ Partial Class frmAssiImportShape
         Me.cboShapeField_GUID_Ort.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboShapeField_GUID_Ort.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboShapeField_GUID_Ort.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboShapeField_GUID_Ort.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.keinButtonImage
+        Me.cboShapeField_GUID_Ort.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboShapeField_GUID_Ort.ButtonImageUser = Nothing
         Me.cboShapeField_GUID_Ort.ButtonTabStop = false
         Me.cboShapeField_GUID_Ort.ButtonToolTip = ""
         Me.cboShapeField_GUID_Ort.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboShapeField_GUID_Ort.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Text
+        Me.cboShapeField_GUID_Ort.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboShapeField_GUID_Ort.ContextMenuInt = Nothing
         Me.cboShapeField_GUID_Ort.DisplayMember = ""
         Me.cboShapeField_GUID_Ort.DisplayText = ""
@@ -622,7 +622,7 @@ Partial Class frmAssiImportShape
         Me.cboShapeField_GUID_Ort.TextColor = System.Drawing.Color.Black
         Me.cboShapeField_GUID_Ort.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer))
         Me.cboShapeField_GUID_Ort.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboShapeField_GUID_Ort.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.cboShapeField_GUID_Ort.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboShapeField_GUID_Ort.Value = ""
         Me.cboShapeField_GUID_Ort.ValueMember = ""
         '
@@ -634,12 +634,12 @@ Partial Class frmAssiImportShape
         Me.cboShapeField_Synonyme.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboShapeField_Synonyme.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboShapeField_Synonyme.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboShapeField_Synonyme.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.keinButtonImage
+        Me.cboShapeField_Synonyme.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboShapeField_Synonyme.ButtonImageUser = Nothing
         Me.cboShapeField_Synonyme.ButtonTabStop = false
         Me.cboShapeField_Synonyme.ButtonToolTip = ""
         Me.cboShapeField_Synonyme.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboShapeField_Synonyme.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Text
+        Me.cboShapeField_Synonyme.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboShapeField_Synonyme.ContextMenuInt = Nothing
         Me.cboShapeField_Synonyme.DisplayMember = ""
         Me.cboShapeField_Synonyme.DisplayText = ""
@@ -686,7 +686,7 @@ Partial Class frmAssiImportShape
         Me.cboShapeField_Synonyme.TextColor = System.Drawing.Color.Black
         Me.cboShapeField_Synonyme.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer))
         Me.cboShapeField_Synonyme.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboShapeField_Synonyme.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.cboShapeField_Synonyme.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboShapeField_Synonyme.Value = ""
         Me.cboShapeField_Synonyme.ValueMember = ""
         '
@@ -698,12 +698,12 @@ Partial Class frmAssiImportShape
         Me.cboShapeField_Nummer.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboShapeField_Nummer.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboShapeField_Nummer.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboShapeField_Nummer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.keinButtonImage
+        Me.cboShapeField_Nummer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboShapeField_Nummer.ButtonImageUser = Nothing
         Me.cboShapeField_Nummer.ButtonTabStop = false
         Me.cboShapeField_Nummer.ButtonToolTip = ""
         Me.cboShapeField_Nummer.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboShapeField_Nummer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Text
+        Me.cboShapeField_Nummer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboShapeField_Nummer.ContextMenuInt = Nothing
         Me.cboShapeField_Nummer.DisplayMember = ""
         Me.cboShapeField_Nummer.DisplayText = ""
@@ -750,7 +750,7 @@ Partial Class frmAssiImportShape
         Me.cboShapeField_Nummer.TextColor = System.Drawing.Color.Black
         Me.cboShapeField_Nummer.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer))
         Me.cboShapeField_Nummer.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboShapeField_Nummer.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.cboShapeField_Nummer.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboShapeField_Nummer.Value = ""
         Me.cboShapeField_Nummer.ValueMember = ""
         '
@@ -762,12 +762,12 @@ Partial Class frmAssiImportShape
         Me.cboShapeField_Bemerkung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboShapeField_Bemerkung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboShapeField_Bemerkung.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboShapeField_Bemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.keinButtonImage
+        Me.cboShapeField_Bemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboShapeField_Bemerkung.ButtonImageUser = Nothing
         Me.cboShapeField_Bemerkung.ButtonTabStop = false
         Me.cboShapeField_Bemerkung.ButtonToolTip = ""
         Me.cboShapeField_Bemerkung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboShapeField_Bemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Text
+        Me.cboShapeField_Bemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboShapeField_Bemerkung.ContextMenuInt = Nothing
         Me.cboShapeField_Bemerkung.DisplayMember = ""
         Me.cboShapeField_Bemerkung.DisplayText = ""
@@ -814,7 +814,7 @@ Partial Class frmAssiImportShape
         Me.cboShapeField_Bemerkung.TextColor = System.Drawing.Color.Black
         Me.cboShapeField_Bemerkung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer))
         Me.cboShapeField_Bemerkung.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboShapeField_Bemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.cboShapeField_Bemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboShapeField_Bemerkung.Value = ""
         Me.cboShapeField_Bemerkung.ValueMember = ""
         '
@@ -828,12 +828,12 @@ Partial Class frmAssiImportShape
         Me.cboShapeField_Bezeichnung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboShapeField_Bezeichnung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboShapeField_Bezeichnung.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboShapeField_Bezeichnung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.keinButtonImage
+        Me.cboShapeField_Bezeichnung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboShapeField_Bezeichnung.ButtonImageUser = Nothing
         Me.cboShapeField_Bezeichnung.ButtonTabStop = false
         Me.cboShapeField_Bezeichnung.ButtonToolTip = ""
         Me.cboShapeField_Bezeichnung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboShapeField_Bezeichnung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Text
+        Me.cboShapeField_Bezeichnung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboShapeField_Bezeichnung.ContextMenuInt = Nothing
         Me.cboShapeField_Bezeichnung.DisplayMember = ""
         Me.cboShapeField_Bezeichnung.DisplayText = ""
@@ -880,7 +880,7 @@ Partial Class frmAssiImportShape
         Me.cboShapeField_Bezeichnung.TextColor = System.Drawing.Color.Black
         Me.cboShapeField_Bezeichnung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer))
         Me.cboShapeField_Bezeichnung.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboShapeField_Bezeichnung.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.cboShapeField_Bezeichnung.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboShapeField_Bezeichnung.Value = ""
         Me.cboShapeField_Bezeichnung.ValueMember = ""
         '
@@ -946,12 +946,12 @@ Partial Class frmAssiImportShape
         Me.cboOrtstyp.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboOrtstyp.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboOrtstyp.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboOrtstyp.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.keinButtonImage
+        Me.cboOrtstyp.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboOrtstyp.ButtonImageUser = Nothing
         Me.cboOrtstyp.ButtonTabStop = false
         Me.cboOrtstyp.ButtonToolTip = ""
         Me.cboOrtstyp.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboOrtstyp.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Text
+        Me.cboOrtstyp.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboOrtstyp.ContextMenuInt = Nothing
         Me.cboOrtstyp.DisplayMember = ""
         Me.cboOrtstyp.DisplayText = ""
@@ -1071,12 +1071,12 @@ Partial Class frmAssiImportShape
         Me.txtArt.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtArt.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtArt.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtArt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.keinButtonImage
+        Me.txtArt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtArt.ButtonImageUser = Nothing
         Me.txtArt.ButtonTabStop = false
         Me.txtArt.ButtonToolTip = ""
         Me.txtArt.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtArt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Text
+        Me.txtArt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtArt.ContextMenuInt = Nothing
         Me.txtArt.DisplayMember = ""
         Me.txtArt.DisplayText = ""
@@ -1123,7 +1123,7 @@ Partial Class frmAssiImportShape
         Me.txtArt.TextColor = System.Drawing.Color.Black
         Me.txtArt.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer))
         Me.txtArt.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtArt.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.txtArt.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.txtArt.Value = ""
         Me.txtArt.ValueMember = ""
         '
@@ -1137,12 +1137,12 @@ Partial Class frmAssiImportShape
         Me.txtJahrBis.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtJahrBis.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtJahrBis.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtJahrBis.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.keinButtonImage
+        Me.txtJahrBis.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtJahrBis.ButtonImageUser = Nothing
         Me.txtJahrBis.ButtonTabStop = false
         Me.txtJahrBis.ButtonToolTip = ""
         Me.txtJahrBis.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtJahrBis.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Text
+        Me.txtJahrBis.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtJahrBis.ContextMenuInt = Nothing
         Me.txtJahrBis.DisplayMember = ""
         Me.txtJahrBis.DisplayText = ""
@@ -1189,7 +1189,7 @@ Partial Class frmAssiImportShape
         Me.txtJahrBis.TextColor = System.Drawing.Color.Black
         Me.txtJahrBis.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer))
         Me.txtJahrBis.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtJahrBis.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.txtJahrBis.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.txtJahrBis.Value = ""
         Me.txtJahrBis.ValueMember = ""
         '
@@ -1203,12 +1203,12 @@ Partial Class frmAssiImportShape
         Me.txtJahrVon.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtJahrVon.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtJahrVon.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtJahrVon.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.keinButtonImage
+        Me.txtJahrVon.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtJahrVon.ButtonImageUser = Nothing
         Me.txtJahrVon.ButtonTabStop = false
         Me.txtJahrVon.ButtonToolTip = ""
         Me.txtJahrVon.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtJahrVon.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Text
+        Me.txtJahrVon.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtJahrVon.ContextMenuInt = Nothing
         Me.txtJahrVon.DisplayMember = ""
         Me.txtJahrVon.DisplayText = ""
@@ -1255,7 +1255,7 @@ Partial Class frmAssiImportShape
         Me.txtJahrVon.TextColor = System.Drawing.Color.Black
         Me.txtJahrVon.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer))
         Me.txtJahrVon.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtJahrVon.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.txtJahrVon.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.txtJahrVon.Value = ""
         Me.txtJahrVon.ValueMember = ""
         '
@@ -1269,12 +1269,12 @@ Partial Class frmAssiImportShape
         Me.txtModultyp.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtModultyp.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtModultyp.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtModultyp.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.keinButtonImage
+        Me.txtModultyp.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtModultyp.ButtonImageUser = Nothing
         Me.txtModultyp.ButtonTabStop = false
         Me.txtModultyp.ButtonToolTip = ""
         Me.txtModultyp.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtModultyp.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Text
+        Me.txtModultyp.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtModultyp.ContextMenuInt = Nothing
         Me.txtModultyp.DisplayMember = ""
         Me.txtModultyp.DisplayText = ""
@@ -1321,7 +1321,7 @@ Partial Class frmAssiImportShape
         Me.txtModultyp.TextColor = System.Drawing.Color.Black
         Me.txtModultyp.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer))
         Me.txtModultyp.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtModultyp.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.txtModultyp.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.txtModultyp.Value = ""
         Me.txtModultyp.ValueMember = ""
         '

@@ -148,7 +148,7 @@ Public Class frmAssiImportShape
     Private Sub txtShapeFile_FileDialog(ByRef Cancel As Boolean, ByRef DialogType As NORNERIO.Standard.Controls.Eingabe.eDialogType, ByRef Title As String, ByRef FileFilter As String, ByRef FilterIndex As Integer, ByRef FileName As String, ByRef OverwritePromt As Boolean) Handles txtShapeFile.FileDialog
 
         Cancel = False
-        DialogType = NORNERIO.Standard.Controls.Eingabe.eDialogType.OpenFile
+        DialogType = NORNERIO.Standard.Controls.Eingabe.eDialogType.OpenFileDialog
         ' The dialog filter follows the current import type, not the extension of the current
         ' value.
         If _ImportAssi = eImportAssiType.Geopackage_Orte Then

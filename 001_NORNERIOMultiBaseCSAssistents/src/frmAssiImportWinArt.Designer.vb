@@ -323,11 +323,11 @@ Public Class frmAssiImportWinArt
         Me.txtMapping.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtMapping.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtMapping.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtMapping.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Dot3
+        Me.txtMapping.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtMapping.ButtonTabStop = False
         Me.txtMapping.ButtonToolTip = ""
         Me.txtMapping.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtMapping.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckOnDoubleClick
+        Me.txtMapping.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtMapping.ContextMenuInt = Nothing
         Me.txtMapping.DisplayMember = ""
         Me.txtMapping.DisplayText = ""
@@ -368,7 +368,7 @@ Public Class frmAssiImportWinArt
         Me.txtMapping.TextColor = System.Drawing.Color.Black
         Me.txtMapping.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtMapping.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtMapping.Type = NORNERIO.Standard.Controls.Eingabe.eType.Combobox
+        Me.txtMapping.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.txtMapping.Value = ""
         Me.txtMapping.ValueMember = ""
         '
@@ -380,11 +380,11 @@ Public Class frmAssiImportWinArt
         Me.txtKategorie.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtKategorie.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtKategorie.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtKategorie.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Dot3
+        Me.txtKategorie.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtKategorie.ButtonTabStop = False
         Me.txtKategorie.ButtonToolTip = ""
         Me.txtKategorie.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtKategorie.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckOnDoubleClick
+        Me.txtKategorie.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtKategorie.ContextMenuInt = Nothing
         Me.txtKategorie.DisplayMember = ""
         Me.txtKategorie.DisplayText = ""
@@ -425,7 +425,7 @@ Public Class frmAssiImportWinArt
         Me.txtKategorie.TextColor = System.Drawing.Color.Black
         Me.txtKategorie.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtKategorie.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtKategorie.Type = NORNERIO.Standard.Controls.Eingabe.eType.Combobox
+        Me.txtKategorie.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.txtKategorie.Value = ""
         Me.txtKategorie.ValueMember = ""
         '

@@ -444,7 +444,7 @@ Public Class frmAssiImportWinArt
     End Sub
     '
     Private Sub WizardControl_Help(sender As Object, e As EventArgs) Handles WizardControl.Help
-        _App.System.ShowHelp(eHelpContext.ImportWinArt, "")
+        _App.System.ShowHelp(eHelpContext.Import_WinArt, "")
     End Sub
     '
     Private Sub frmAssiImportWinArt_HelpButtonClicked(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles Me.HelpButtonClicked

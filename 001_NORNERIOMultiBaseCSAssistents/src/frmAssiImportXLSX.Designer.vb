@@ -266,11 +266,11 @@ Partial Class frmAssiImportXLSX
         Me.cboDataTable.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboDataTable.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboDataTable.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboDataTable.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.OrdnerKlosed_12x12
+        Me.cboDataTable.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.cboDataTable.ButtonTabStop = False
         Me.cboDataTable.ButtonToolTip = ""
         Me.cboDataTable.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboDataTable.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Normal
+        Me.cboDataTable.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboDataTable.ContextMenuInt = Nothing
         Me.cboDataTable.DisplayMember = ""
         Me.cboDataTable.DisplayText = ""
@@ -307,7 +307,7 @@ Partial Class frmAssiImportXLSX
         Me.cboDataTable.TextBackColor = System.Drawing.SystemColors.Window
         Me.cboDataTable.TextColor = System.Drawing.Color.Black
         Me.cboDataTable.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboDataTable.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text_ComboList
+        Me.cboDataTable.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboDataTable.Value = ""
         Me.cboDataTable.ValueMember = ""
         '
@@ -319,11 +319,11 @@ Partial Class frmAssiImportXLSX
         Me.txtFileName.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtFileName.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtFileName.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtFileName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.OrdnerKlosed_12x12
+        Me.txtFileName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtFileName.ButtonTabStop = False
         Me.txtFileName.ButtonToolTip = ""
         Me.txtFileName.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtFileName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Normal
+        Me.txtFileName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtFileName.ContextMenuInt = Nothing
         Me.txtFileName.DisplayMember = ""
         Me.txtFileName.DisplayText = ""
@@ -360,7 +360,7 @@ Partial Class frmAssiImportXLSX
         Me.txtFileName.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtFileName.TextColor = System.Drawing.Color.Black
         Me.txtFileName.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtFileName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text_MitButton
+        Me.txtFileName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtFileName.Value = ""
         Me.txtFileName.ValueMember = ""
         '

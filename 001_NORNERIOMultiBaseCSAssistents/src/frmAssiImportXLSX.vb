@@ -55,11 +55,11 @@ Public Class frmAssiImportXLSX
     Public ReadOnly Property CreateOrtszuordnung As clsEnums.eCreateOrtszuordnung
         Get
             If optOrtszuordnung_Referenz.Checked Then
-                Return clsEnums.eCreateOrtszuordnung.Feste_Ortszuordnung
+                Return clsEnums.eCreateOrtszuordnung.Fest
             ElseIf optOrtszuordnung_Basisort.Checked Then
-                Return clsEnums.eCreateOrtszuordnung.Basisort_Ortszuordnung
+                Return clsEnums.eCreateOrtszuordnung.Basisort
             Else
-                Return clsEnums.eCreateOrtszuordnung.Keine_Ortszuordnung
+                Return clsEnums.eCreateOrtszuordnung.Keine
             End If
         End Get
     End Property
@@ -266,10 +266,10 @@ Public Class frmAssiImportXLSX
 
         Select Case _ImportMode
             Case eImportMode.Excel
-                _App.System.ShowHelp(clsEnums.eHelpContext.ImportAssistentXLSX, "")
+                _App.System.ShowHelp(clsEnums.eHelpContext.Import_Excel_Beobachtungen, "")
 
             Case eImportMode.MDB
-                _App.System.ShowHelp(clsEnums.eHelpContext.ImportAssistentMDB, "")
+                _App.System.ShowHelp(clsEnums.eHelpContext.Import_Access, "")
         End Select
     End Sub
 

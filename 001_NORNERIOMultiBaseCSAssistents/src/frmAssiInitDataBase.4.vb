@@ -173,7 +173,7 @@ Partial Public Class frmAssiInitDataBase
         End With
 
 		Select Case _App.Database.DBMS
-			Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle
+			Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
 				_App.NetObjects.Functions.OracleUpdateCLOB_DoWork(_App.Database.OLEDBConnection, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
 		End Select
 
@@ -223,7 +223,7 @@ Partial Public Class frmAssiInitDataBase
 		' The queued CLOB updates are applied only after all rows are inserted, since their WHERE
 		' clauses target the new ID_SQL values. They are applied only on Oracle.
 		Select Case _App.Database.DBMS
-			Case Enums.eDBMS.Oracle
+			Case Enums.eDBMS.eOracle
 				_App.NetObjects.Functions.OracleUpdateCLOB_DoWork(_App.Database.OLEDBConnection, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
 		End Select
 
@@ -259,32 +259,32 @@ Partial Public Class frmAssiInitDataBase
 		' Rights are written after the INSERT because each update needs the row to exist. Each
 		' value is stored as a byte array of its text, and the group is stored as the eugAdmin
 		' enum converted to String.
-		_App.NetObjects.Access.UpdateTableBinaryItem(oCnn, "tblUser", "UserGroup", clsGlobalFunctions.TextStringToByteArray(CType(eUserGroup.eugAdmin, String)), "GUID_User=" & clsGlobalFunctions.FormatGUID(sGUID_Admin, oCnn, ",", True), 0, oCnn, "", True)
+		_App.NetObjects.Access.UpdateTableBinaryItem(oCnn, "tblUser", "UserGroup", clsGlobalFunctions.TextStringToByteArray(CType(eUserGroup.DatenbankAdmin_4, String)), "GUID_User=" & clsGlobalFunctions.FormatGUID(sGUID_Admin, oCnn, ",", True), 0, oCnn, "", True)
 
 		' Flags taken from the eugAdmin group rights become "1" or "0". MaxListe, NoFalse and
 		' CloudUser are always "0"; SQLUpdate and SQLSelect are always "1".
-		_App.NetObjects.Access.UpdateTableBinaryItem(oCnn, "tblUser", "Import", clsGlobalFunctions.TextStringToByteArray(IIf(_App.User.GetUserGroupRightsData(eUserGroup.eugAdmin, eUserGroupDefaultData.euugImport, True), "1", "0")), "GUID_User=" & clsGlobalFunctions.FormatGUID(sGUID_Admin, oCnn, ",", True), 0, oCnn, "", True)
-		_App.NetObjects.Access.UpdateTableBinaryItem(oCnn, "tblUser", "Export", clsGlobalFunctions.TextStringToByteArray(IIf(_App.User.GetUserGroupRightsData(eUserGroup.eugAdmin, eUserGroupDefaultData.euugExport, True), "1", "0")), "GUID_User=" & clsGlobalFunctions.FormatGUID(sGUID_Admin, oCnn, ",", True), 0, oCnn, "", True)
-		_App.NetObjects.Access.UpdateTableBinaryItem(oCnn, "tblUser", "FFHMonitoring", clsGlobalFunctions.TextStringToByteArray(IIf(_App.User.GetUserGroupRightsData(eUserGroup.eugAdmin, eUserGroupDefaultData.euugFFHMonitoring, True), "1", "0")), "GUID_User=" & clsGlobalFunctions.FormatGUID(sGUID_Admin, oCnn, ",", True), 0, oCnn, "", True)
+		_App.NetObjects.Access.UpdateTableBinaryItem(oCnn, "tblUser", "Import", clsGlobalFunctions.TextStringToByteArray(IIf(_App.User.GetUserGroupRightsData(eUserGroup.DatenbankAdmin_4, eUserGroupDefaultData.Import, True), "1", "0")), "GUID_User=" & clsGlobalFunctions.FormatGUID(sGUID_Admin, oCnn, ",", True), 0, oCnn, "", True)
+		_App.NetObjects.Access.UpdateTableBinaryItem(oCnn, "tblUser", "Export", clsGlobalFunctions.TextStringToByteArray(IIf(_App.User.GetUserGroupRightsData(eUserGroup.DatenbankAdmin_4, eUserGroupDefaultData.Export, True), "1", "0")), "GUID_User=" & clsGlobalFunctions.FormatGUID(sGUID_Admin, oCnn, ",", True), 0, oCnn, "", True)
+		_App.NetObjects.Access.UpdateTableBinaryItem(oCnn, "tblUser", "FFHMonitoring", clsGlobalFunctions.TextStringToByteArray(IIf(_App.User.GetUserGroupRightsData(eUserGroup.DatenbankAdmin_4, eUserGroupDefaultData.FFHMonitoring, True), "1", "0")), "GUID_User=" & clsGlobalFunctions.FormatGUID(sGUID_Admin, oCnn, ",", True), 0, oCnn, "", True)
 		_App.NetObjects.Access.UpdateTableBinaryItem(oCnn, "tblUser", "MaxListe", clsGlobalFunctions.TextStringToByteArray("0"), "GUID_User=" & clsGlobalFunctions.FormatGUID(sGUID_Admin, oCnn, ",", True), 0, oCnn, "", True)
-		_App.NetObjects.Access.UpdateTableBinaryItem(oCnn, "tblUser", "NoIntern", clsGlobalFunctions.TextStringToByteArray(IIf(_App.User.GetUserGroupRightsData(eUserGroup.eugAdmin, eUserGroupDefaultData.euugNoIntern, True), "1", "0")), "GUID_User=" & clsGlobalFunctions.FormatGUID(sGUID_Admin, oCnn, ",", True), 0, oCnn, "", True)
+		_App.NetObjects.Access.UpdateTableBinaryItem(oCnn, "tblUser", "NoIntern", clsGlobalFunctions.TextStringToByteArray(IIf(_App.User.GetUserGroupRightsData(eUserGroup.DatenbankAdmin_4, eUserGroupDefaultData.NoIntern, True), "1", "0")), "GUID_User=" & clsGlobalFunctions.FormatGUID(sGUID_Admin, oCnn, ",", True), 0, oCnn, "", True)
 		_App.NetObjects.Access.UpdateTableBinaryItem(oCnn, "tblUser", "NoFalse", clsGlobalFunctions.TextStringToByteArray("0"), "GUID_User=" & clsGlobalFunctions.FormatGUID(sGUID_Admin, oCnn, ",", True), 0, oCnn, "", True)
-		_App.NetObjects.Access.UpdateTableBinaryItem(oCnn, "tblUser", "OnlyProtect", clsGlobalFunctions.TextStringToByteArray(IIf(_App.User.GetUserGroupRightsData(eUserGroup.eugAdmin, eUserGroupDefaultData.euugOnlyProtect, True), "1", "0")), "GUID_User=" & clsGlobalFunctions.FormatGUID(sGUID_Admin, oCnn, ",", True), 0, oCnn, "", True)
-		_App.NetObjects.Access.UpdateTableBinaryItem(oCnn, "tblUser", "ChangePassword", clsGlobalFunctions.TextStringToByteArray(IIf(_App.User.GetUserGroupRightsData(eUserGroup.eugAdmin, eUserGroupDefaultData.euugChangePassword, True), "1", "0")), "GUID_User=" & clsGlobalFunctions.FormatGUID(sGUID_Admin, oCnn, ",", True), 0, oCnn, "", True)
+		_App.NetObjects.Access.UpdateTableBinaryItem(oCnn, "tblUser", "OnlyProtect", clsGlobalFunctions.TextStringToByteArray(IIf(_App.User.GetUserGroupRightsData(eUserGroup.DatenbankAdmin_4, eUserGroupDefaultData.OnlyProtected, True), "1", "0")), "GUID_User=" & clsGlobalFunctions.FormatGUID(sGUID_Admin, oCnn, ",", True), 0, oCnn, "", True)
+		_App.NetObjects.Access.UpdateTableBinaryItem(oCnn, "tblUser", "ChangePassword", clsGlobalFunctions.TextStringToByteArray(IIf(_App.User.GetUserGroupRightsData(eUserGroup.DatenbankAdmin_4, eUserGroupDefaultData.ChangePWD, True), "1", "0")), "GUID_User=" & clsGlobalFunctions.FormatGUID(sGUID_Admin, oCnn, ",", True), 0, oCnn, "", True)
 		_App.NetObjects.Access.UpdateTableBinaryItem(oCnn, "tblUser", "CloudUser", clsGlobalFunctions.TextStringToByteArray("0"), "GUID_User=" & clsGlobalFunctions.FormatGUID(sGUID_Admin, oCnn, ",", True), 0, oCnn, "", True)
 		_App.NetObjects.Access.UpdateTableBinaryItem(oCnn, "tblUser", "SQLUpdate", clsGlobalFunctions.TextStringToByteArray("1"), "GUID_User=" & clsGlobalFunctions.FormatGUID(sGUID_Admin, oCnn, ",", True), 0, oCnn, "", True)
 		_App.NetObjects.Access.UpdateTableBinaryItem(oCnn, "tblUser", "SQLSelect", clsGlobalFunctions.TextStringToByteArray("1"), "GUID_User=" & clsGlobalFunctions.FormatGUID(sGUID_Admin, oCnn, ",", True), 0, oCnn, "", True)
 
 		' UseHerkuenfte and ExportMBCS take the group default data converted to String, not a
 		' "1"/"0" flag.
-		_App.NetObjects.Access.UpdateTableBinaryItem(oCnn, "tblUser", "UseHerkuenfte", clsGlobalFunctions.TextStringToByteArray(CType(_App.User.GetUserGroupDefaultRightsData(eUserGroup.eugAdmin, eUserGroupDefaultData.euugNutzeHerkuenfte), String)), "GUID_User=" & clsGlobalFunctions.FormatGUID(sGUID_Admin, oCnn, ",", True), 0, oCnn, "", True)
+		_App.NetObjects.Access.UpdateTableBinaryItem(oCnn, "tblUser", "UseHerkuenfte", clsGlobalFunctions.TextStringToByteArray(CType(_App.User.GetUserGroupDefaultRightsData(eUserGroup.DatenbankAdmin_4, eUserGroupDefaultData.UseHerkuenfte), String)), "GUID_User=" & clsGlobalFunctions.FormatGUID(sGUID_Admin, oCnn, ",", True), 0, oCnn, "", True)
 		_App.NetObjects.Access.UpdateTableBinaryItem(oCnn, "tblUser", "DisableUserSQL", clsGlobalFunctions.TextStringToByteArray("1"), "GUID_User=" & clsGlobalFunctions.FormatGUID(sGUID_Admin, oCnn, ",", True), 0, oCnn, "", True)
-		_App.NetObjects.Access.UpdateTableBinaryItem(oCnn, "tblUser", "DisableHerausgabe", clsGlobalFunctions.TextStringToByteArray(IIf(_App.User.GetUserGroupRightsData(eUserGroup.eugAdmin, eUserGroupDefaultData.euugDisableHerausgabe, True), "1", "0")), "GUID_User=" & clsGlobalFunctions.FormatGUID(sGUID_Admin, oCnn, ",", True), 0, oCnn, "", True)
-		_App.NetObjects.Access.UpdateTableBinaryItem(oCnn, "tblUser", "EditKorrekturItems", clsGlobalFunctions.TextStringToByteArray(IIf(_App.User.GetUserGroupRightsData(eUserGroup.eugAdmin, eUserGroupDefaultData.euugEditKorrekturItems, True), "1", "0")), "GUID_User=" & clsGlobalFunctions.FormatGUID(sGUID_Admin, oCnn, ",", True), 0, oCnn, "", True)
+		_App.NetObjects.Access.UpdateTableBinaryItem(oCnn, "tblUser", "DisableHerausgabe", clsGlobalFunctions.TextStringToByteArray(IIf(_App.User.GetUserGroupRightsData(eUserGroup.DatenbankAdmin_4, eUserGroupDefaultData.DisableHerausgabe, True), "1", "0")), "GUID_User=" & clsGlobalFunctions.FormatGUID(sGUID_Admin, oCnn, ",", True), 0, oCnn, "", True)
+		_App.NetObjects.Access.UpdateTableBinaryItem(oCnn, "tblUser", "EditKorrekturItems", clsGlobalFunctions.TextStringToByteArray(IIf(_App.User.GetUserGroupRightsData(eUserGroup.DatenbankAdmin_4, eUserGroupDefaultData.EditKorrekturItems, True), "1", "0")), "GUID_User=" & clsGlobalFunctions.FormatGUID(sGUID_Admin, oCnn, ",", True), 0, oCnn, "", True)
 		' UseLogin follows the user-management checkbox, so the admin needs a login only when that
 		' option was chosen.
 		_App.NetObjects.Access.UpdateTableBinaryItem(oCnn, "tblUser", "UseLogin", clsGlobalFunctions.TextStringToByteArray(IIf(chkAktivateUserManagement.Checked, "1", "0")), "GUID_User=" & clsGlobalFunctions.FormatGUID(sGUID_Admin, oCnn, ",", True), 0, oCnn, "", True)
-		_App.NetObjects.Access.UpdateTableBinaryItem(oCnn, "tblUser", "ExportMBCS", clsGlobalFunctions.TextStringToByteArray(CType(_App.User.GetUserGroupDefaultRightsData(eUserGroup.eugAdmin, eUserGroupDefaultData.euugExportMBCS), String)), "GUID_User=" & clsGlobalFunctions.FormatGUID(sGUID_Admin, oCnn, ",", True), 0, oCnn, "", True)
+		_App.NetObjects.Access.UpdateTableBinaryItem(oCnn, "tblUser", "ExportMBCS", clsGlobalFunctions.TextStringToByteArray(CType(_App.User.GetUserGroupDefaultRightsData(eUserGroup.DatenbankAdmin_4, eUserGroupDefaultData.ExportMBCS), String)), "GUID_User=" & clsGlobalFunctions.FormatGUID(sGUID_Admin, oCnn, ",", True), 0, oCnn, "", True)
 
 	End Sub
 

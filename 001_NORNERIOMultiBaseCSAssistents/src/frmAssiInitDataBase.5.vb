@@ -287,10 +287,10 @@ Partial Public Class frmAssiInitDataBase
         End Select
 
         'Tabellen öffnen
-        alTables.Add(clsTables.eTables.tblBundesland)
-        alTables.Add(clsTables.eTables.tblAbholung)
-        alTables.Add(clsTables.eTables.tblKartenwerk)
-        alTables.Add(clsTables.eTables.tblGemeinden)
+        alTables.Add(clsTables.eTables.tblBeobachter)
+        alTables.Add(clsTables.eTables.tblHerkunft)
+        alTables.Add(clsTables.eTables.tblSammlung)
+        alTables.Add(clsTables.eTables.tblAtlas)
 
         ' The first pass only counts records to size the progress bar, so each table is read
         ' twice. Missing or empty tables are skipped here and again in the import pass.
@@ -331,7 +331,7 @@ Partial Public Class frmAssiInitDataBase
 
             'Importieren
             Select Case _App.NetObjects.Access.DBMS(oCnn)
-                Case Standard.BaseClasses.Enums.eDBMS.SQLServer, Standard.BaseClasses.Enums.eDBMS.SQLExpress
+                Case Standard.BaseClasses.Enums.eDBMS.eSQLServer, Standard.BaseClasses.Enums.eDBMS.eSQLServer
                     InsertDataset_Insert_Bulk(oCnn, oTable, dt)
                     Continue For
                 Case Else

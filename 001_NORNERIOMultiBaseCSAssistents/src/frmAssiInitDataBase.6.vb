@@ -70,7 +70,7 @@ Partial Public Class frmAssiInitDataBase
 
             KeyIndex += 1
 
-            If _App.NetObjects.Access.DBMS(oCnn) = Enums.eDBMS.Oracle Then
+            If _App.NetObjects.Access.DBMS(oCnn) = Enums.eDBMS.eOracle Then
                 If MemoFieldNames.Count > 0 Then
                     Select Case oTable.KeyFieldDataType.Name.ToLower
                         Case "Int".ToLower, "Int32".ToLower
@@ -101,19 +101,19 @@ Partial Public Class frmAssiInitDataBase
                 End Select
 
                 Select Case oTable.Table
-                    Case clsTables.eTables.tblAssignKnot
+                    Case clsTables.eTables.tblAtlas
                         If oColumne.ColumnName.Trim.ToLower = "ID_Atlas".Trim.ToLower Then
                             FieldValue = KeyIndex
                         End If
-                    Case clsTables.eTables.tblCollectionEvent
+                    Case clsTables.eTables.tblSammlung
                         If oColumne.ColumnName.Trim.ToLower = "ID_Sammlung".Trim.ToLower Then
                             FieldValue = KeyIndex
                         End If
-                    Case clsTables.eTables.tblOrigin
+                    Case clsTables.eTables.tblHerkunft
                         If oColumne.ColumnName.Trim.ToLower = "ID_Herkunft".Trim.ToLower Then
                             FieldValue = KeyIndex
                         End If
-                    Case clsTables.eTables.tblObserver
+                    Case clsTables.eTables.tblBeobachter
                         If oColumne.ColumnName.Trim.ToLower = "ID_Beobachter".Trim.ToLower Then
                             FieldValue = KeyIndex
                         End If
@@ -163,7 +163,7 @@ Partial Public Class frmAssiInitDataBase
                         Case Else
                             FieldValue = "'" & oRow.Item(oColumne.ColumnName).ToString.Replace("'", "''") & "'"
                             FieldValue = FieldValue.Replace(Chr(0), "")
-                            If _App.NetObjects.Access.DBMS(oCnn) = Enums.eDBMS.Oracle Then
+                            If _App.NetObjects.Access.DBMS(oCnn) = Enums.eDBMS.eOracle Then
                                 If MemoFieldNames.Contains(oColumne.ColumnName.ToUpper) Then
                                     If FieldValue.Length > 4000 Then
                                         FieldValue = "''"
@@ -239,7 +239,7 @@ Partial Public Class frmAssiInitDataBase
 
             KeyIndex += 1
 
-            If _App.NetObjects.Access.DBMS(oCnn) = Enums.eDBMS.Oracle Then
+            If _App.NetObjects.Access.DBMS(oCnn) = Enums.eDBMS.eOracle Then
                 If MemoFieldNames.Count > 0 Then
                     Select Case oTable.KeyFieldDataType.Name.ToLower
                         Case "Int".ToLower, "Int32".ToLower
@@ -266,19 +266,19 @@ Partial Public Class frmAssiInitDataBase
                 End Select
 
                 Select Case oTable.Table
-                    Case clsTables.eTables.tblAssignKnot
+                    Case clsTables.eTables.tblAtlas
                         If oColumne.ColumnName.Trim.ToLower = "ID_Atlas".Trim.ToLower Then
                             ValueToSet = KeyIndex
                         End If
-                    Case clsTables.eTables.tblCollectionEvent
+                    Case clsTables.eTables.tblSammlung
                         If oColumne.ColumnName.Trim.ToLower = "ID_Sammlung".Trim.ToLower Then
                             ValueToSet = KeyIndex
                         End If
-                    Case clsTables.eTables.tblOrigin
+                    Case clsTables.eTables.tblHerkunft
                         If oColumne.ColumnName.Trim.ToLower = "ID_Herkunft".Trim.ToLower Then
                             ValueToSet = KeyIndex
                         End If
-                    Case clsTables.eTables.tblObserver
+                    Case clsTables.eTables.tblBeobachter
                         If oColumne.ColumnName.Trim.ToLower = "ID_Beobachter".Trim.ToLower Then
                             ValueToSet = KeyIndex
                         End If
@@ -342,7 +342,7 @@ Partial Public Class frmAssiInitDataBase
                             ValueToSet = CBool(NZ(oRowOrgin.Item(oColumne.ColumnName), 0))
                         Case Else
                             FieldValue = oRowOrgin.Item(oColumne.ColumnName).ToString.Replace("'", "''")
-                            If _App.NetObjects.Access.DBMS(oCnn) = Enums.eDBMS.Oracle Then
+                            If _App.NetObjects.Access.DBMS(oCnn) = Enums.eDBMS.eOracle Then
                                 If MemoFieldNames.Contains(oColumne.ColumnName.ToUpper) Then
                                     If FieldValue.Length > 4000 Then
                                         _App.NetObjects.Functions.OracleUpdateCLOB_Add(oTable.TableName, oColumne.ColumnName, FieldValue, KeyFilter)
@@ -361,7 +361,7 @@ Partial Public Class frmAssiInitDataBase
                 End If
 
                 Select Case _App.NetObjects.Access.DBMS(oCnn)
-                    Case Enums.eDBMS.Oracle
+                    Case Enums.eDBMS.eOracle
                         Select Case oColumne.DataType.Name.ToLower
                             Case "Boolean".ToLower
                                 If Not ValueToSet Is DBNull.Value Then
@@ -380,7 +380,7 @@ Partial Public Class frmAssiInitDataBase
                                     End If
                                 End If
                         End Select
-                    Case Enums.eDBMS.MS_SQL
+                    Case Enums.eDBMS.eSQLServer
                 End Select
 
                 oRow.Item(oColumne.ColumnName) = ValueToSet
@@ -395,9 +395,9 @@ Partial Public Class frmAssiInitDataBase
             If CounterAll > 200 Then
                 System.Windows.Forms.Application.DoEvents()
                 Select Case _App.NetObjects.Access.DBMS(oCnn)
-                    Case Enums.eDBMS.Oracle
+                    Case Enums.eDBMS.eOracle
                         _App.NetObjects.Access.OracleBulkInsert(oCnn, oTable.TableName, oDTBulk, _App.Database.CommandTimeOut, Nothing, 0, oTable.BulkRemoveDoubleQuotes)
-                    Case Enums.eDBMS.MS_SQL
+                    Case Enums.eDBMS.eSQLServer
                         _App.NetObjects.Access.SQLBulkInsert(oCnn, oTable.TableName, oDTBulk, _App.Database.CommandTimeOut, Nothing, 0, oTable.BulkRemoveDoubleQuotes)
                 End Select
                 oDTBulk.Rows.Clear()
@@ -408,9 +408,9 @@ Partial Public Class frmAssiInitDataBase
         System.Windows.Forms.Application.DoEvents()
 
         Select Case _App.NetObjects.Access.DBMS(oCnn)
-            Case Enums.eDBMS.Oracle
+            Case Enums.eDBMS.eOracle
                 _App.NetObjects.Access.OracleBulkInsert(oCnn, oTable.TableName, oDTBulk, _App.Database.CommandTimeOut, Nothing, 0, oTable.BulkRemoveDoubleQuotes)
-            Case Enums.eDBMS.MS_SQL
+            Case Enums.eDBMS.eSQLServer
                 _App.NetObjects.Access.SQLBulkInsert(oCnn, oTable.TableName, oDTBulk, _App.Database.CommandTimeOut, Nothing, 0, oTable.BulkRemoveDoubleQuotes)
         End Select
 

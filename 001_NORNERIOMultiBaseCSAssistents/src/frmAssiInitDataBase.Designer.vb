@@ -304,12 +304,12 @@ Partial Class frmAssiInitDataBase
         Me.txtDataBase.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtDataBase.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtDataBase.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtDataBase.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Text
+        Me.txtDataBase.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtDataBase.ButtonImageUser = Nothing
         Me.txtDataBase.ButtonTabStop = False
         Me.txtDataBase.ButtonToolTip = ""
         Me.txtDataBase.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtDataBase.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Text
+        Me.txtDataBase.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtDataBase.ContextMenuInt = Nothing
         Me.txtDataBase.DisplayMember = ""
         Me.txtDataBase.DisplayText = ""
@@ -356,7 +356,7 @@ Partial Class frmAssiInitDataBase
         Me.txtDataBase.TextColor = System.Drawing.Color.Black
         Me.txtDataBase.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtDataBase.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtDataBase.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.txtDataBase.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.txtDataBase.Value = ""
         Me.txtDataBase.ValueMember = ""
         '
@@ -378,7 +378,7 @@ Partial Class frmAssiInitDataBase
         Me.GridGrouping.ColumnCaptions = CType(resources.GetObject("GridGrouping.ColumnCaptions"), System.Collections.Generic.Dictionary(Of String, String))
         Me.GridGrouping.ColumnMinWidth = 80
         Me.GridGrouping.ExcludeColumns = CType(resources.GetObject("GridGrouping.ExcludeColumns"), System.Collections.Generic.List(Of String))
-        Me.GridGrouping.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.UnderReprotingDistinctValues
+        Me.GridGrouping.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.Simple
         Me.GridGrouping.HeaderTextColor = System.Drawing.Color.Black
         Me.GridGrouping.InternContextmenuOnHeaders_Enabled = False
         Me.GridGrouping.InternContextmenuOnHeaders_ShowColumnSchema = False
@@ -399,8 +399,8 @@ Partial Class frmAssiInitDataBase
         Me.GridGrouping.IsUseGridLines = False
         Me.GridGrouping.IsUseInternColumnRemove = False
         Me.GridGrouping.IsUseInternColumnSelection = False
-        Me.GridGrouping.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.NormaFont
-        Me.GridGrouping.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.MiddleSize
+        Me.GridGrouping.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.MicrosoftSansSerif
+        Me.GridGrouping.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.Medium
         Me.GridGrouping.Location = New System.Drawing.Point(8, 35)
         Me.GridGrouping.MaxRowsFilterBar = 50000
         Me.GridGrouping.MultiSelect = True
@@ -409,7 +409,7 @@ Partial Class frmAssiInitDataBase
         Me.GridGrouping.RegistryType = ""
         Me.GridGrouping.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(221, Byte), Integer), CType(CType(252, Byte), Integer))
         Me.GridGrouping.SelectionTextColor = System.Drawing.Color.Black
-        Me.GridGrouping.ShowCurrentCellBorderBehavior = Syncfusion.Windows.Forms.Grid.GridShowCurrentCellBorder.SolidAndInactive
+        Me.GridGrouping.ShowCurrentCellBorderBehavior = Syncfusion.Windows.Forms.Grid.GridShowCurrentCellBorder.GrayWhenLostFocus
         Me.GridGrouping.Size = New System.Drawing.Size(515, 253)
         Me.GridGrouping.StandardColumns = CType(resources.GetObject("GridGrouping.StandardColumns"), System.Collections.Generic.List(Of String))
         Me.GridGrouping.TabIndex = 0
@@ -490,12 +490,12 @@ Partial Class frmAssiInitDataBase
         Me.txtStammdatenFile.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtStammdatenFile.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtStammdatenFile.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtStammdatenFile.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Text
+        Me.txtStammdatenFile.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtStammdatenFile.ButtonImageUser = Nothing
         Me.txtStammdatenFile.ButtonTabStop = False
         Me.txtStammdatenFile.ButtonToolTip = ""
         Me.txtStammdatenFile.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtStammdatenFile.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Text
+        Me.txtStammdatenFile.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtStammdatenFile.ContextMenuInt = Nothing
         Me.txtStammdatenFile.DisplayMember = ""
         Me.txtStammdatenFile.DisplayText = ""
@@ -542,7 +542,7 @@ Partial Class frmAssiInitDataBase
         Me.txtStammdatenFile.TextColor = System.Drawing.Color.Black
         Me.txtStammdatenFile.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtStammdatenFile.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtStammdatenFile.Type = NORNERIO.Standard.Controls.Eingabe.eType.OpenFile
+        Me.txtStammdatenFile.Type = NORNERIO.Standard.Controls.Eingabe.eType.FileOpen
         Me.txtStammdatenFile.Value = ""
         Me.txtStammdatenFile.ValueMember = ""
         '

@@ -37,7 +37,7 @@ Partial Public Class frmAssiKoordinaten
 
                 ' Pasted values are taken as WGS84 decimal degrees, so system and input mode are
                 ' switched before the text is written.
-                cboEPSG2.EPSG = clsCoordinateSystem.eKnownEPSGSystems.WGS84
+                cboEPSG2.EPSG = clsCoordinateSystem.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84
                 cboEingabeTyp.Value = CStr(eEingabeModus.Dezimal)
 
                 ' Sign sits in a fixed column and numbers are space-padded so every value fills

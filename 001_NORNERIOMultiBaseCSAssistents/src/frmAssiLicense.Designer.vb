@@ -234,12 +234,12 @@ Partial Class frmAssiLicense
     Me.txtPassword.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
     Me.txtPassword.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
     Me.txtPassword.BackGroundColor = System.Drawing.Color.Empty
-    Me.txtPassword.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Leer
+    Me.txtPassword.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Eye
     Me.txtPassword.ButtonImageUser = Nothing
     Me.txtPassword.ButtonTabStop = False
     Me.txtPassword.ButtonToolTip = "Kennwort anzeigen"
     Me.txtPassword.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.txtPassword.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.nur_Werte_aus_Liste
+    Me.txtPassword.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
     Me.txtPassword.ContextMenuInt = Nothing
     Me.txtPassword.DisplayMember = ""
     Me.txtPassword.DisplayText = ""
@@ -286,7 +286,7 @@ Partial Class frmAssiLicense
     Me.txtPassword.TextColor = System.Drawing.Color.Black
     Me.txtPassword.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtPassword.TextReadOnlyColor = System.Drawing.Color.Gray
-    Me.txtPassword.Type = NORNERIO.Standard.Controls.Eingabe.eType.IsText
+    Me.txtPassword.Type = NORNERIO.Standard.Controls.Eingabe.eType.Password
     Me.txtPassword.Value = ""
     Me.txtPassword.ValueMember = ""
     '
@@ -300,12 +300,12 @@ Partial Class frmAssiLicense
     Me.txtUserName.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
     Me.txtUserName.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
     Me.txtUserName.BackGroundColor = System.Drawing.Color.Empty
-    Me.txtUserName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Leer
+    Me.txtUserName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
     Me.txtUserName.ButtonImageUser = Nothing
     Me.txtUserName.ButtonTabStop = False
     Me.txtUserName.ButtonToolTip = ""
     Me.txtUserName.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.txtUserName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.nur_Werte_aus_Liste
+    Me.txtUserName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
     Me.txtUserName.ContextMenuInt = Nothing
     Me.txtUserName.DisplayMember = ""
     Me.txtUserName.DisplayText = ""
@@ -352,7 +352,7 @@ Partial Class frmAssiLicense
     Me.txtUserName.TextColor = System.Drawing.Color.Black
     Me.txtUserName.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtUserName.TextReadOnlyColor = System.Drawing.Color.Gray
-    Me.txtUserName.Type = NORNERIO.Standard.Controls.Eingabe.eType.IsEMail
+    Me.txtUserName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
     Me.txtUserName.Value = ""
     Me.txtUserName.ValueMember = ""
     '

@@ -76,9 +76,9 @@ Public Class frmAssiLicense
     
     ' Other app types keep the designer title "MultiBaseCS".
     Select Case Me._App.Version.AppType
-      Case eAppType.cAppTypeHome
+      Case eAppType.Home
         Me.Text = "Aktivierung MultiBaseCS Home"
-      Case eAppType.cAppTypeProfessional
+      Case eAppType.Professional
         Me.Text = "Aktivierung MultiBaseCS Professional"
     End Select
 
@@ -161,7 +161,7 @@ Public Class frmAssiLicense
         ' the finish page. Only Failed, UnknownError, UnknownStatus and Expired keep the user on
         ' this page.
         Select Case udtLicenseData.Status
-          Case BaseClasses.clsUserLicense.eLicenseStatus.Failed
+          Case BaseClasses.clsUserLicense.eLicenseStatus.DataNotValid
             If udtLicenseData.ErrMsg.Trim <> "" Then
               MessageBox.Show(udtLicenseData.ErrMsg.Trim, "Produktaktivierung", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Else
@@ -170,7 +170,7 @@ Public Class frmAssiLicense
             e.Cancel = True
             Exit Sub
             
-          Case BaseClasses.clsUserLicense.eLicenseStatus.UnknownError, BaseClasses.clsUserLicense.eLicenseStatus.UnknownStatus
+          Case BaseClasses.clsUserLicense.eLicenseStatus.HasError, BaseClasses.clsUserLicense.eLicenseStatus.HasErrorNoLicense
             If udtLicenseData.ErrMsg.Trim <> "" Then
               MessageBox.Show(udtLicenseData.ErrMsg.Trim, "Produktaktivierung", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Else
@@ -225,11 +225,11 @@ Public Class frmAssiLicense
   ''' The title-bar help and the wizard help button both open the same help context.
   ''' </summary>
   Private Sub frmAssiLicense_HelpButtonClicked(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.HelpButtonClicked
-    _App.System.ShowHelp(eHelpContext.Dialog_Assi_Lizenz, "")
+    _App.System.ShowHelp(eHelpContext.Installation_Produktaktivierung, "")
   End Sub
 
   Private Sub WizardControl_Help(ByVal sender As Object, ByVal e As EventArgs) Handles WizardControl.Help
-    _App.System.ShowHelp(eHelpContext.Dialog_Assi_Lizenz, "")
+    _App.System.ShowHelp(eHelpContext.Installation_Produktaktivierung, "")
   End Sub
 
 #End Region

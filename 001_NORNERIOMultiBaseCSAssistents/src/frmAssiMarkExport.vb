@@ -23,11 +23,11 @@ Public Class frmAssiMarkExport
         Get
             ' optListe is checked in the designer. When no option is checked, the result falls
             ' back to DataGridView.
-            If optListe.Checked = True Then Return eDataSourceMode.DataGridView
+            If optListe.Checked = True Then Return eDataSourceMode.DataBase
             If optDataBase.Checked = True Then Return eDataSourceMode.Database
-            If optFilter.Checked = True Then Return eDataSourceMode.DatabaseFilter
+            If optFilter.Checked = True Then Return eDataSourceMode.ActiveFilter
 
-            Return eDataSourceMode.DataGridView
+            Return eDataSourceMode.DataBase
         End Get
     End Property
 

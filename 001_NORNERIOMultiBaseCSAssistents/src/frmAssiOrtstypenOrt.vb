@@ -33,9 +33,9 @@ Public Class frmAssiOrtstypenOrt
                 Return _App.UserRights.AllowEditFFHOrte
             Else
                 If _Ort Is Nothing Then
-                    Return _App.User.HasRights(eUserRights.NewDataAdd, "", "", "")
+                    Return _App.User.HasRights(eUserRights.eAddNewOrt, "", "", "")
                 Else
-                    Return _App.User.HasRights(eUserRights.EditandDeleteOwnData, _Ort.GUID_User, "", "")
+                    Return _App.User.HasRights(eUserRights.eEditOrt, _Ort.GUID_User, "", "")
                 End If
             End If
         End Get

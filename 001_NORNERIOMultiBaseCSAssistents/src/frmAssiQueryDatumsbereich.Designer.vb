@@ -201,12 +201,12 @@ Partial Class frmAssiQueryDatumsbereich : Inherits ComponentFactory.Krypton.Tool
         Me.txtDatumEnde.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtDatumEnde.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtDatumEnde.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtDatumEnde.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtDatumEnde.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtDatumEnde.ButtonImageUser = Nothing
         Me.txtDatumEnde.ButtonTabStop = False
         Me.txtDatumEnde.ButtonToolTip = "Enddatum auswählen ..."
         Me.txtDatumEnde.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtDatumEnde.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.all
+        Me.txtDatumEnde.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtDatumEnde.ContextMenuInt = Nothing
         Me.txtDatumEnde.DisplayMember = ""
         Me.txtDatumEnde.DisplayText = ""
@@ -253,7 +253,7 @@ Partial Class frmAssiQueryDatumsbereich : Inherits ComponentFactory.Krypton.Tool
         Me.txtDatumEnde.TextColor = System.Drawing.Color.Black
         Me.txtDatumEnde.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer))
         Me.txtDatumEnde.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtDatumEnde.Type = NORNERIO.Standard.Controls.Eingabe.eType.cboDatum
+        Me.txtDatumEnde.Type = NORNERIO.Standard.Controls.Eingabe.eType.Datum
         Me.txtDatumEnde.Value = ""
         Me.txtDatumEnde.ValueMember = ""
         '
@@ -267,12 +267,12 @@ Partial Class frmAssiQueryDatumsbereich : Inherits ComponentFactory.Krypton.Tool
         Me.txtDatumStart.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtDatumStart.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtDatumStart.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtDatumStart.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtDatumStart.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtDatumStart.ButtonImageUser = Nothing
         Me.txtDatumStart.ButtonTabStop = False
         Me.txtDatumStart.ButtonToolTip = "Startdatum auswählen ..."
         Me.txtDatumStart.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtDatumStart.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.all
+        Me.txtDatumStart.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtDatumStart.ContextMenuInt = Nothing
         Me.txtDatumStart.DisplayMember = ""
         Me.txtDatumStart.DisplayText = ""
@@ -319,7 +319,7 @@ Partial Class frmAssiQueryDatumsbereich : Inherits ComponentFactory.Krypton.Tool
         Me.txtDatumStart.TextColor = System.Drawing.Color.Black
         Me.txtDatumStart.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer))
         Me.txtDatumStart.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtDatumStart.Type = NORNERIO.Standard.Controls.Eingabe.eType.cboDatum
+        Me.txtDatumStart.Type = NORNERIO.Standard.Controls.Eingabe.eType.Datum
         Me.txtDatumStart.Value = ""
         Me.txtDatumStart.ValueMember = ""
         '
@@ -333,12 +333,12 @@ Partial Class frmAssiQueryDatumsbereich : Inherits ComponentFactory.Krypton.Tool
         Me.cboFilterField.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboFilterField.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboFilterField.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboFilterField.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.cboFilterField.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboFilterField.ButtonImageUser = Nothing
         Me.cboFilterField.ButtonTabStop = False
         Me.cboFilterField.ButtonToolTip = ""
         Me.cboFilterField.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboFilterField.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.all
+        Me.cboFilterField.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboFilterField.ContextMenuInt = Nothing
         Me.cboFilterField.DisplayMember = ""
         Me.cboFilterField.DisplayText = ""
@@ -385,7 +385,7 @@ Partial Class frmAssiQueryDatumsbereich : Inherits ComponentFactory.Krypton.Tool
         Me.cboFilterField.TextColor = System.Drawing.Color.Black
         Me.cboFilterField.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer))
         Me.cboFilterField.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.cboFilterField.Type = NORNERIO.Standard.Controls.Eingabe.eType.liste
+        Me.cboFilterField.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboFilterField.Value = ""
         Me.cboFilterField.ValueMember = ""
         '

@@ -47,7 +47,7 @@ Public Class frmAssiQueryDatumsbereich
                     ElseIf IsDate(txtDatumEnde.Value) Then
                         txtWhere.Append("#FIELDDATUM#::date <= to_date('" & CDate(txtDatumEnde.Value).ToString("dd.MM.yyyy") & "','dd.mm.yyyy')")
                     End If
-                Case eDBMS.Oracle
+                Case eDBMS.eOracle
                     If IsDate(txtDatumStart.Value) AndAlso IsDate(txtDatumEnde.Value) Then
                         ' trunc drops the time part so records from the end day still match.
                         txtWhere.Append("trunc(#FIELDDATUM#) BETWEEN to_date('" & CDate(txtDatumStart.Value).ToString("dd.MM.yyyy") & "','dd.mm.yyyy') AND to_date('" & CDate(txtDatumEnde.Value).ToString("dd.MM.yyyy") & "','dd.mm.yyyy')")
@@ -56,7 +56,7 @@ Public Class frmAssiQueryDatumsbereich
                     ElseIf IsDate(txtDatumEnde.Value) Then
                         txtWhere.Append("trunc(#FIELDDATUM#) <= to_date('" & CDate(txtDatumEnde.Value).ToString("dd.MM.yyyy") & "','dd.mm.yyyy')")
                     End If
-                Case eDBMS.SQLServer
+                Case eDBMS.eSQLServer
                     If IsDate(txtDatumStart.Value) AndAlso IsDate(txtDatumEnde.Value) Then
                         ' SQL Server gets the year-first text instead of the dotted form used
                         ' above.

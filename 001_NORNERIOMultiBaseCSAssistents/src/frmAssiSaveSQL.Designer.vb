@@ -201,12 +201,12 @@ Partial Class frmAssiSaveSQL
         Me.txtName.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtName.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtName.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Senden
+        Me.txtName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtName.ButtonImageUser = Nothing
         Me.txtName.ButtonTabStop = False
         Me.txtName.ButtonToolTip = ""
         Me.txtName.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Combine
+        Me.txtName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtName.ContextMenuInt = Nothing
         Me.txtName.DisplayMember = ""
         Me.txtName.DisplayText = ""
@@ -253,7 +253,7 @@ Partial Class frmAssiSaveSQL
         Me.txtName.TextColor = System.Drawing.Color.Black
         Me.txtName.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtName.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtName.Value = ""
         Me.txtName.ValueMember = ""
         '
@@ -268,12 +268,12 @@ Partial Class frmAssiSaveSQL
         Me.txtBemerkung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBemerkung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBemerkung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Senden
+        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtBemerkung.ButtonImageUser = Nothing
         Me.txtBemerkung.ButtonTabStop = False
         Me.txtBemerkung.ButtonToolTip = ""
         Me.txtBemerkung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Combine
+        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtBemerkung.ContextMenuInt = Nothing
         Me.txtBemerkung.DisplayMember = ""
         Me.txtBemerkung.DisplayText = ""
@@ -320,7 +320,7 @@ Partial Class frmAssiSaveSQL
         Me.txtBemerkung.TextColor = System.Drawing.Color.Black
         Me.txtBemerkung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBemerkung.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBemerkung.Value = ""
         Me.txtBemerkung.ValueMember = ""
         '
@@ -334,12 +334,12 @@ Partial Class frmAssiSaveSQL
         Me.txtSQL.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtSQL.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtSQL.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtSQL.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Senden
+        Me.txtSQL.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtSQL.ButtonImageUser = Nothing
         Me.txtSQL.ButtonTabStop = False
         Me.txtSQL.ButtonToolTip = ""
         Me.txtSQL.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtSQL.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Combine
+        Me.txtSQL.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtSQL.ContextMenuInt = Nothing
         Me.txtSQL.DisplayMember = ""
         Me.txtSQL.DisplayText = ""
@@ -386,7 +386,7 @@ Partial Class frmAssiSaveSQL
         Me.txtSQL.TextColor = System.Drawing.Color.Black
         Me.txtSQL.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtSQL.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtSQL.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtSQL.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtSQL.Value = ""
         Me.txtSQL.ValueMember = ""
         '

@@ -169,13 +169,13 @@ Public Class frmAssiSearchDuplicate
     ''' The form help button, the wizard Help button and F1 all open the same help context.
     ''' </summary>
     Private Sub frmAssiSearchDuplicate_HelpButtonClicked(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.HelpButtonClicked
-        _App.System.ShowHelp(clsEnums.eHelpContext.cFormFindDuplicates, "")
+        _App.System.ShowHelp(clsEnums.eHelpContext.Liste_Duplikatsuche, "")
     End Sub
     Private Sub WizardControl_Help(ByVal sender As Object, ByVal e As System.EventArgs) Handles WizardControl.Help
-        _App.System.ShowHelp(clsEnums.eHelpContext.cFormFindDuplicates, "")
+        _App.System.ShowHelp(clsEnums.eHelpContext.Liste_Duplikatsuche, "")
     End Sub
     Private Sub frmAssiSearchDuplicate_HelpRequested(ByVal sender As Object, ByVal hlpevent As System.Windows.Forms.HelpEventArgs) Handles Me.HelpRequested
-        _App.System.ShowHelp(clsEnums.eHelpContext.cFormFindDuplicates, "")
+        _App.System.ShowHelp(clsEnums.eHelpContext.Liste_Duplikatsuche, "")
     End Sub
 
 #End Region

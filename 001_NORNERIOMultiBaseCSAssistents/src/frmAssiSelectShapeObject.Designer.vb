@@ -244,11 +244,11 @@ Partial Class frmAssiSelectShapeObject
         Me.txtShapeFile.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtShapeFile.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtShapeFile.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtShapeFile.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Ellipse_3Points
+        Me.txtShapeFile.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtShapeFile.ButtonTabStop = False
         Me.txtShapeFile.ButtonToolTip = ""
         Me.txtShapeFile.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtShapeFile.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Ohne
+        Me.txtShapeFile.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtShapeFile.ContextMenuInt = Nothing
         Me.txtShapeFile.DisplayMember = ""
         Me.txtShapeFile.DisplayText = ""
@@ -289,7 +289,7 @@ Partial Class frmAssiSelectShapeObject
         Me.txtShapeFile.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtShapeFile.TextColor = System.Drawing.Color.Black
         Me.txtShapeFile.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtShapeFile.Type = NORNERIO.Standard.Controls.Eingabe.eType.oFileOrdnerName
+        Me.txtShapeFile.Type = NORNERIO.Standard.Controls.Eingabe.eType.FolderSelect
         Me.txtShapeFile.UseSystemPasswortChar = False
         Me.txtShapeFile.Value = ""
         Me.txtShapeFile.ValueMember = ""
@@ -345,7 +345,7 @@ Partial Class frmAssiSelectShapeObject
         Me.cboEPSG.AllowedSystems = ""
         Me.cboEPSG.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.cboEPSG.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.DHDN_GK2
+        Me.cboEPSG.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Gauß_Krueger_Bessel_2_Streifen
         Me.cboEPSG.IsLabelBold = False
         Me.cboEPSG.IsLabelVisible = False
         Me.cboEPSG.Label = "Referenzsystem"
@@ -419,11 +419,11 @@ Partial Class frmAssiSelectShapeObject
         Me.cboShapeFeldWert.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboShapeFeldWert.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboShapeFeldWert.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboShapeFeldWert.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Ellipse_3Points
+        Me.cboShapeFeldWert.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.cboShapeFeldWert.ButtonTabStop = False
         Me.cboShapeFeldWert.ButtonToolTip = ""
         Me.cboShapeFeldWert.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboShapeFeldWert.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Ohne
+        Me.cboShapeFeldWert.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboShapeFeldWert.ContextMenuInt = Nothing
         Me.cboShapeFeldWert.DisplayMember = ""
         Me.cboShapeFeldWert.DisplayText = ""
@@ -464,7 +464,7 @@ Partial Class frmAssiSelectShapeObject
         Me.cboShapeFeldWert.TextBackColor = System.Drawing.Color.White
         Me.cboShapeFeldWert.TextColor = System.Drawing.Color.Black
         Me.cboShapeFeldWert.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboShapeFeldWert.Type = NORNERIO.Standard.Controls.Eingabe.eType.oString
+        Me.cboShapeFeldWert.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.cboShapeFeldWert.UseSystemPasswortChar = False
         Me.cboShapeFeldWert.Value = ""
         Me.cboShapeFeldWert.ValueMember = ""
@@ -475,11 +475,11 @@ Partial Class frmAssiSelectShapeObject
         Me.cboShapeField.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboShapeField.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboShapeField.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboShapeField.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Ellipse_3Points
+        Me.cboShapeField.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.cboShapeField.ButtonTabStop = False
         Me.cboShapeField.ButtonToolTip = ""
         Me.cboShapeField.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboShapeField.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Ohne
+        Me.cboShapeField.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboShapeField.ContextMenuInt = Nothing
         Me.cboShapeField.DisplayMember = ""
         Me.cboShapeField.DisplayText = ""
@@ -520,7 +520,7 @@ Partial Class frmAssiSelectShapeObject
         Me.cboShapeField.TextBackColor = System.Drawing.Color.White
         Me.cboShapeField.TextColor = System.Drawing.Color.Black
         Me.cboShapeField.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboShapeField.Type = NORNERIO.Standard.Controls.Eingabe.eType.oString
+        Me.cboShapeField.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.cboShapeField.UseSystemPasswortChar = False
         Me.cboShapeField.Value = ""
         Me.cboShapeField.ValueMember = ""

@@ -79,7 +79,7 @@ Public Class frmAssiSelectShapeObject
         Cancel = False
         ' Opens the dialog at the currently chosen file.
         FileName = Me.txtShapeFile.Value
-        DialogType = NORNERIO.Standard.Controls.Eingabe.eDialogType.oFile
+        DialogType = NORNERIO.Standard.Controls.Eingabe.eDialogType.OpenFileDialog
         Title = "Shape-Datei auswählen ..."
         FileFilter = "ESRI Shape-Datei (*.shp)|*.shp"
         FilterIndex = 1
@@ -142,7 +142,7 @@ Public Class frmAssiSelectShapeObject
                 If KoodinatenSystem.EPSG > 0 Then
                     Me.cboEPSG.EPSG = KoodinatenSystem.EPSG
                 Else
-                    Me.cboEPSG.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.WGS84
+                    Me.cboEPSG.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84
                 End If
 
                 ' With exactly one element there is nothing to pick, so the field/value page is

@@ -21,13 +21,13 @@ Partial Public Class frmAssiShapeExport
     Public ReadOnly Property DataSourceModus As clsEnums.eDataSourceMode
         Get
             If Me.optListe.Checked Then
-                Return clsEnums.eDataSourceMode.List
+                Return clsEnums.eDataSourceMode.DataBase
             ElseIf Me.optDataBase.Checked Then
-                Return clsEnums.eDataSourceMode.DB
+                Return clsEnums.eDataSourceMode.DataBase
             ElseIf Me.optFilter.Checked Then
-                Return clsEnums.eDataSourceMode.Filter
+                Return clsEnums.eDataSourceMode.ActiveFilter
             Else
-                Return clsEnums.eDataSourceMode.List
+                Return clsEnums.eDataSourceMode.DataBase
             End If
         End Get
     End Property
@@ -409,7 +409,7 @@ Partial Public Class frmAssiShapeExport
             Me.txtBatBase_ZentralY.Value = .Get34uFormSetting(cApplicationName, cRegistryName, "BatBase_ZentralY", "")
 
             ' With nothing stored, the coordinate system defaults to WGS84.
-            Me.cboEPSG.EPSG = CInt(.Get34uFormSetting(cApplicationName, cRegistryName, "EPSG", CInt(clsCoordinateSystem.eKnownEPSGSystems.WGS84)))
+            Me.cboEPSG.EPSG = CInt(.Get34uFormSetting(cApplicationName, cRegistryName, "EPSG", CInt(clsCoordinateSystem.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84)))
             Me.chkBatBase_UseAllDataFromRingnummer.Checked = CBool(.Get34uFormSetting(cApplicationName, cRegistryName, "BatBase_UseAllDataFromRingnummer", True))
             Me.chkBatBase_Zentralpunkt.Checked = CBool(.Get34uFormSetting(cApplicationName, cRegistryName, "BatBase_Zentralpunkt", False))
             Me.cboBeringung.Value = CInt(.Get34uFormSetting(cApplicationName, cRegistryName, "Beringung", CInt(clsEnums.eBatBaseZeitraum.Beide)))

@@ -78,7 +78,7 @@ Public Class frmAssiShapeObject
     Try
       Cancel = False
       FileName = Me.txtShapeFile.Value
-      DialogType = Standard.Controls.Eingabe.eDialogType.cOpenFileDialog
+      DialogType = Standard.Controls.Eingabe.eDialogType.OpenFileDialog
       Title = "Shape-Datei auswählen ..."
       FileFilter = "ESRI Shape-Datei (*.shp)|*.shp"
       FilterIndex = 1

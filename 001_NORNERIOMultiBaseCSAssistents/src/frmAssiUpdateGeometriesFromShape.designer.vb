@@ -251,12 +251,12 @@ Partial Class frmAssiUpdateGeometriesFromShape
         Me.cboDataTable.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboDataTable.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboDataTable.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboDataTable.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Down
+        Me.cboDataTable.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.cboDataTable.ButtonImageUser = Nothing
         Me.cboDataTable.ButtonTabStop = false
         Me.cboDataTable.ButtonToolTip = ""
         Me.cboDataTable.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboDataTable.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.NoCheckBoxes
+        Me.cboDataTable.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboDataTable.ContextMenuInt = Nothing
         Me.cboDataTable.DisplayMember = ""
         Me.cboDataTable.DisplayText = ""
@@ -303,7 +303,7 @@ Partial Class frmAssiUpdateGeometriesFromShape
         Me.cboDataTable.TextColor = System.Drawing.Color.Black
         Me.cboDataTable.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer))
         Me.cboDataTable.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboDataTable.Type = NORNERIO.Standard.Controls.Eingabe.eType.Combobox
+        Me.cboDataTable.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboDataTable.Value = ""
         Me.cboDataTable.ValueMember = ""
         Me.cboDataTable.Visible = false
@@ -318,12 +318,12 @@ Partial Class frmAssiUpdateGeometriesFromShape
         Me.txtShapeFile.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtShapeFile.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtShapeFile.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtShapeFile.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Down
+        Me.txtShapeFile.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtShapeFile.ButtonImageUser = Nothing
         Me.txtShapeFile.ButtonTabStop = false
         Me.txtShapeFile.ButtonToolTip = ""
         Me.txtShapeFile.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtShapeFile.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.NoCheckBoxes
+        Me.txtShapeFile.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtShapeFile.ContextMenuInt = Nothing
         Me.txtShapeFile.DisplayMember = ""
         Me.txtShapeFile.DisplayText = ""
@@ -370,7 +370,7 @@ Partial Class frmAssiUpdateGeometriesFromShape
         Me.txtShapeFile.TextColor = System.Drawing.Color.Black
         Me.txtShapeFile.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer))
         Me.txtShapeFile.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtShapeFile.Type = NORNERIO.Standard.Controls.Eingabe.eType.Dateiname
+        Me.txtShapeFile.Type = NORNERIO.Standard.Controls.Eingabe.eType.FileOpen
         Me.txtShapeFile.Value = ""
         Me.txtShapeFile.ValueMember = ""
         '
@@ -425,7 +425,7 @@ Partial Class frmAssiUpdateGeometriesFromShape
         Me.cboEPSG.AllowedSystems = ""
         Me.cboEPSG.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right),System.Windows.Forms.AnchorStyles)
-        Me.cboEPSG.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Pulkovo_1942_83_GK_Zone3
+        Me.cboEPSG.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Gauß_Krueger_Pulkovo_194283_Zone_3
         Me.cboEPSG.IsLabelBold = false
         Me.cboEPSG.IsLabelVisible = false
         Me.cboEPSG.IsReadOnly = false
@@ -516,12 +516,12 @@ Partial Class frmAssiUpdateGeometriesFromShape
         Me.cboShapeField_GUID_Ort.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboShapeField_GUID_Ort.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboShapeField_GUID_Ort.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboShapeField_GUID_Ort.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Down
+        Me.cboShapeField_GUID_Ort.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.cboShapeField_GUID_Ort.ButtonImageUser = Nothing
         Me.cboShapeField_GUID_Ort.ButtonTabStop = false
         Me.cboShapeField_GUID_Ort.ButtonToolTip = ""
         Me.cboShapeField_GUID_Ort.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboShapeField_GUID_Ort.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.NoCheckBoxes
+        Me.cboShapeField_GUID_Ort.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboShapeField_GUID_Ort.ContextMenuInt = Nothing
         Me.cboShapeField_GUID_Ort.DisplayMember = ""
         Me.cboShapeField_GUID_Ort.DisplayText = ""
@@ -568,7 +568,7 @@ Partial Class frmAssiUpdateGeometriesFromShape
         Me.cboShapeField_GUID_Ort.TextColor = System.Drawing.Color.Black
         Me.cboShapeField_GUID_Ort.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer))
         Me.cboShapeField_GUID_Ort.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboShapeField_GUID_Ort.Type = NORNERIO.Standard.Controls.Eingabe.eType.Combobox
+        Me.cboShapeField_GUID_Ort.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboShapeField_GUID_Ort.Value = ""
         Me.cboShapeField_GUID_Ort.ValueMember = ""
         '
@@ -580,12 +580,12 @@ Partial Class frmAssiUpdateGeometriesFromShape
         Me.cboShapeField_IDOrtFFHBFN.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboShapeField_IDOrtFFHBFN.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboShapeField_IDOrtFFHBFN.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboShapeField_IDOrtFFHBFN.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Down
+        Me.cboShapeField_IDOrtFFHBFN.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.cboShapeField_IDOrtFFHBFN.ButtonImageUser = Nothing
         Me.cboShapeField_IDOrtFFHBFN.ButtonTabStop = false
         Me.cboShapeField_IDOrtFFHBFN.ButtonToolTip = ""
         Me.cboShapeField_IDOrtFFHBFN.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboShapeField_IDOrtFFHBFN.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.NoCheckBoxes
+        Me.cboShapeField_IDOrtFFHBFN.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboShapeField_IDOrtFFHBFN.ContextMenuInt = Nothing
         Me.cboShapeField_IDOrtFFHBFN.DisplayMember = ""
         Me.cboShapeField_IDOrtFFHBFN.DisplayText = ""
@@ -632,7 +632,7 @@ Partial Class frmAssiUpdateGeometriesFromShape
         Me.cboShapeField_IDOrtFFHBFN.TextColor = System.Drawing.Color.Black
         Me.cboShapeField_IDOrtFFHBFN.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer))
         Me.cboShapeField_IDOrtFFHBFN.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboShapeField_IDOrtFFHBFN.Type = NORNERIO.Standard.Controls.Eingabe.eType.Combobox
+        Me.cboShapeField_IDOrtFFHBFN.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboShapeField_IDOrtFFHBFN.Value = ""
         Me.cboShapeField_IDOrtFFHBFN.ValueMember = ""
         '
@@ -644,12 +644,12 @@ Partial Class frmAssiUpdateGeometriesFromShape
         Me.cboShapeField_Nummer.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboShapeField_Nummer.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboShapeField_Nummer.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboShapeField_Nummer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Down
+        Me.cboShapeField_Nummer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.cboShapeField_Nummer.ButtonImageUser = Nothing
         Me.cboShapeField_Nummer.ButtonTabStop = false
         Me.cboShapeField_Nummer.ButtonToolTip = ""
         Me.cboShapeField_Nummer.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboShapeField_Nummer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.NoCheckBoxes
+        Me.cboShapeField_Nummer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboShapeField_Nummer.ContextMenuInt = Nothing
         Me.cboShapeField_Nummer.DisplayMember = ""
         Me.cboShapeField_Nummer.DisplayText = ""
@@ -696,7 +696,7 @@ Partial Class frmAssiUpdateGeometriesFromShape
         Me.cboShapeField_Nummer.TextColor = System.Drawing.Color.Black
         Me.cboShapeField_Nummer.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer))
         Me.cboShapeField_Nummer.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboShapeField_Nummer.Type = NORNERIO.Standard.Controls.Eingabe.eType.Combobox
+        Me.cboShapeField_Nummer.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboShapeField_Nummer.Value = ""
         Me.cboShapeField_Nummer.ValueMember = ""
         '
@@ -708,12 +708,12 @@ Partial Class frmAssiUpdateGeometriesFromShape
         Me.cboShapeField_Synonyme.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboShapeField_Synonyme.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboShapeField_Synonyme.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboShapeField_Synonyme.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Down
+        Me.cboShapeField_Synonyme.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.cboShapeField_Synonyme.ButtonImageUser = Nothing
         Me.cboShapeField_Synonyme.ButtonTabStop = false
         Me.cboShapeField_Synonyme.ButtonToolTip = ""
         Me.cboShapeField_Synonyme.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboShapeField_Synonyme.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.NoCheckBoxes
+        Me.cboShapeField_Synonyme.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboShapeField_Synonyme.ContextMenuInt = Nothing
         Me.cboShapeField_Synonyme.DisplayMember = ""
         Me.cboShapeField_Synonyme.DisplayText = ""
@@ -760,7 +760,7 @@ Partial Class frmAssiUpdateGeometriesFromShape
         Me.cboShapeField_Synonyme.TextColor = System.Drawing.Color.Black
         Me.cboShapeField_Synonyme.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer))
         Me.cboShapeField_Synonyme.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboShapeField_Synonyme.Type = NORNERIO.Standard.Controls.Eingabe.eType.Combobox
+        Me.cboShapeField_Synonyme.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboShapeField_Synonyme.Value = ""
         Me.cboShapeField_Synonyme.ValueMember = ""
         '
@@ -774,12 +774,12 @@ Partial Class frmAssiUpdateGeometriesFromShape
         Me.cboShapeField_Bezeichnung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboShapeField_Bezeichnung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboShapeField_Bezeichnung.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboShapeField_Bezeichnung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Down
+        Me.cboShapeField_Bezeichnung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.cboShapeField_Bezeichnung.ButtonImageUser = Nothing
         Me.cboShapeField_Bezeichnung.ButtonTabStop = false
         Me.cboShapeField_Bezeichnung.ButtonToolTip = ""
         Me.cboShapeField_Bezeichnung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboShapeField_Bezeichnung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.NoCheckBoxes
+        Me.cboShapeField_Bezeichnung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboShapeField_Bezeichnung.ContextMenuInt = Nothing
         Me.cboShapeField_Bezeichnung.DisplayMember = ""
         Me.cboShapeField_Bezeichnung.DisplayText = ""
@@ -826,7 +826,7 @@ Partial Class frmAssiUpdateGeometriesFromShape
         Me.cboShapeField_Bezeichnung.TextColor = System.Drawing.Color.Black
         Me.cboShapeField_Bezeichnung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer))
         Me.cboShapeField_Bezeichnung.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboShapeField_Bezeichnung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Combobox
+        Me.cboShapeField_Bezeichnung.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboShapeField_Bezeichnung.Value = ""
         Me.cboShapeField_Bezeichnung.ValueMember = ""
         '
@@ -890,12 +890,12 @@ Partial Class frmAssiUpdateGeometriesFromShape
         Me.cboShapeField_y.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboShapeField_y.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboShapeField_y.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboShapeField_y.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Down
+        Me.cboShapeField_y.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.cboShapeField_y.ButtonImageUser = Nothing
         Me.cboShapeField_y.ButtonTabStop = false
         Me.cboShapeField_y.ButtonToolTip = ""
         Me.cboShapeField_y.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboShapeField_y.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.NoCheckBoxes
+        Me.cboShapeField_y.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboShapeField_y.ContextMenuInt = Nothing
         Me.cboShapeField_y.DisplayMember = ""
         Me.cboShapeField_y.DisplayText = ""
@@ -942,7 +942,7 @@ Partial Class frmAssiUpdateGeometriesFromShape
         Me.cboShapeField_y.TextColor = System.Drawing.Color.Black
         Me.cboShapeField_y.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer))
         Me.cboShapeField_y.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboShapeField_y.Type = NORNERIO.Standard.Controls.Eingabe.eType.Combobox
+        Me.cboShapeField_y.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboShapeField_y.Value = ""
         Me.cboShapeField_y.ValueMember = ""
         '
@@ -956,12 +956,12 @@ Partial Class frmAssiUpdateGeometriesFromShape
         Me.cboShapeField_x.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboShapeField_x.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboShapeField_x.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboShapeField_x.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Down
+        Me.cboShapeField_x.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.cboShapeField_x.ButtonImageUser = Nothing
         Me.cboShapeField_x.ButtonTabStop = false
         Me.cboShapeField_x.ButtonToolTip = ""
         Me.cboShapeField_x.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboShapeField_x.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.NoCheckBoxes
+        Me.cboShapeField_x.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboShapeField_x.ContextMenuInt = Nothing
         Me.cboShapeField_x.DisplayMember = ""
         Me.cboShapeField_x.DisplayText = ""
@@ -1008,7 +1008,7 @@ Partial Class frmAssiUpdateGeometriesFromShape
         Me.cboShapeField_x.TextColor = System.Drawing.Color.Black
         Me.cboShapeField_x.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer))
         Me.cboShapeField_x.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboShapeField_x.Type = NORNERIO.Standard.Controls.Eingabe.eType.Combobox
+        Me.cboShapeField_x.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboShapeField_x.Value = ""
         Me.cboShapeField_x.ValueMember = ""
         '

@@ -217,7 +217,7 @@ Public Class frmAssiUpdateGeometriesFromShape
     ''' </summary>
     Private Sub txtShapeFile_FileDialog(ByRef Cancel As Boolean, ByRef DialogType As Eingabe.eDialogType, ByRef Title As String, ByRef FileFilter As String, ByRef FilterIndex As Integer, ByRef FileName As String, ByRef OverwritePromt As Boolean) Handles txtShapeFile.FileDialog
         Cancel = False
-        DialogType = Eingabe.eDialogType.Open
+        DialogType = Eingabe.eDialogType.OpenFileDialog
         If UseGeopackage Then
             Title = "Geo-Package auswählen ..."
             FileFilter = "Geopackage-Dateien (*.gpkg)|*.gpkg"
@@ -382,7 +382,7 @@ Public Class frmAssiUpdateGeometriesFromShape
                         Return False
                     End If
 
-                    aShapeFile = clsFunctions.OpenShapeFile(sDSN)
+                    aShapeFile = NORNERIO.Standard.GIS.clsFunctions.OpenShapeFile(sDSN)
                     If aShapeFile Is Nothing Then
                         MessageBox.Show("Die angegebene Shape-Datei kann nicht geöffnet werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         Return False

@@ -79,11 +79,11 @@ Partial Class frmCreateWerbeoSurvey
         Me.txtSurveyDescription.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtSurveyDescription.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtSurveyDescription.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtSurveyDescription.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Dreieck
+        Me.txtSurveyDescription.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtSurveyDescription.ButtonTabStop = False
         Me.txtSurveyDescription.ButtonToolTip = ""
         Me.txtSurveyDescription.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtSurveyDescription.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Standard
+        Me.txtSurveyDescription.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtSurveyDescription.ContextMenuInt = Nothing
         Me.txtSurveyDescription.DisplayMember = ""
         Me.txtSurveyDescription.DisplayText = ""
@@ -125,7 +125,7 @@ Partial Class frmCreateWerbeoSurvey
         Me.txtSurveyDescription.TextColor = System.Drawing.Color.Black
         Me.txtSurveyDescription.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtSurveyDescription.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtSurveyDescription.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtSurveyDescription.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtSurveyDescription.Value = ""
         Me.txtSurveyDescription.ValueMember = ""
         '
@@ -137,11 +137,11 @@ Partial Class frmCreateWerbeoSurvey
         Me.txtSurveyName.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtSurveyName.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtSurveyName.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtSurveyName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Dreieck
+        Me.txtSurveyName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtSurveyName.ButtonTabStop = False
         Me.txtSurveyName.ButtonToolTip = ""
         Me.txtSurveyName.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtSurveyName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Standard
+        Me.txtSurveyName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtSurveyName.ContextMenuInt = Nothing
         Me.txtSurveyName.DisplayMember = ""
         Me.txtSurveyName.DisplayText = ""
@@ -183,7 +183,7 @@ Partial Class frmCreateWerbeoSurvey
         Me.txtSurveyName.TextColor = System.Drawing.Color.Black
         Me.txtSurveyName.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtSurveyName.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtSurveyName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtSurveyName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtSurveyName.Value = ""
         Me.txtSurveyName.ValueMember = ""
         '

@@ -248,12 +248,12 @@ Public Class frmDatenpflege
     End Sub
 
     Private Sub frmDatenpflege_HelpButtonClicked(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles Me.HelpButtonClicked
-        _App.System.ShowHelp(eHelpContext.Systemdaten_Datenpflege, "")
+        _App.System.ShowHelp(eHelpContext.Werkzeuge_Dienstprogramme, "")
     End Sub
 
 #End Region
 
     Private Sub FormFooterStyle_HelpButtonClick() Handles FormFooterStyle.HelpButtonClick
-        _App.System.ShowHelp(eHelpContext.Systemdaten_Datenpflege, "")
+        _App.System.ShowHelp(eHelpContext.Werkzeuge_Dienstprogramme, "")
     End Sub
 End Class

@@ -1,7 +1,7 @@
 Imports NORNERIO.Standard.BaseClasses
 ''' <summary>
-''' Administrator restrictions, taken from the INI data held by the application version. Every value
-''' is read-only here and nothing is written back, so these can only be changed in the INI source.
+''' Administrator restrictions, taken from the INI data held by the application version and the 022 AdminConfig flags in the registry. Every value
+''' is read-only here and nothing is written back, so these can only be changed in those sources.
 ''' </summary>
 Public Class clsAdminSettings
   Private _App As clsApplication
@@ -165,6 +165,15 @@ Public Class clsAdminSettings
     If IsNumeric(_App.Version.INIFileData.Admin_NoShowUserList) Then _IsNoShowUserList = _App.Version.INIFileData.Admin_NoShowUserList
     If IsNumeric(_App.Version.INIFileData.Admin_NoBrowserConnection) Then _IsNoBrowserConnection = _App.Version.INIFileData.Admin_NoBrowserConnection
     If IsNumeric(_App.Version.INIFileData.Admin_NoLastDataBaseList) Then _IsNoLastDataBaseList = _App.Version.INIFileData.Admin_NoLastDataBaseList
+    ' The flags 022 AdminConfig saves in HKLM Software\MultiBaseCS ("True"/"False") count over the INI entries.
+    Dim oReg As New clsRegistry
+    _IsNoAutoCheckUpdate = CBool(oReg.GetSetting(clsRegistry.eRegistryType.HKEY_LOCAL_MACHINE, "Software\MultiBaseCS", "NoAutoCheckUpdate", CStr(_IsNoAutoCheckUpdate)))
+    _IsNoSplashScreen = CBool(oReg.GetSetting(clsRegistry.eRegistryType.HKEY_LOCAL_MACHINE, "Software\MultiBaseCS", "NoSplashScreen", CStr(_IsNoSplashScreen)))
+    _IsNoDataBaseConnectionDialog = CBool(oReg.GetSetting(clsRegistry.eRegistryType.HKEY_LOCAL_MACHINE, "Software\MultiBaseCS", "NoDataBaseConnectionDialog", CStr(_IsNoDataBaseConnectionDialog)))
+    _IsNoShowServerName = CBool(oReg.GetSetting(clsRegistry.eRegistryType.HKEY_LOCAL_MACHINE, "Software\MultiBaseCS", "NoShowServerName", CStr(_IsNoShowServerName)))
+    _IsNoShowUserList = CBool(oReg.GetSetting(clsRegistry.eRegistryType.HKEY_LOCAL_MACHINE, "Software\MultiBaseCS", "NoShowUserList", CStr(_IsNoShowUserList)))
+    _IsNoBrowserConnection = CBool(oReg.GetSetting(clsRegistry.eRegistryType.HKEY_LOCAL_MACHINE, "Software\MultiBaseCS", "NoBrowserConnection", CStr(_IsNoBrowserConnection)))
+    _IsNoLastDataBaseList = CBool(oReg.GetSetting(clsRegistry.eRegistryType.HKEY_LOCAL_MACHINE, "Software\MultiBaseCS", "NoLastDataBaseList", CStr(_IsNoLastDataBaseList)))
 
     If IsNumeric(_App.Version.INIFileData.Admin_ExcludeModul_BatBase) Then _ExcludeModul_BatBase = _App.Version.INIFileData.Admin_ExcludeModul_BatBase
     If IsNumeric(_App.Version.INIFileData.Admin_ExcludeModul_BilderUndDokumente) Then _ExcludeModul_BilderUndDokumente = _App.Version.INIFileData.Admin_ExcludeModul_BilderUndDokumente

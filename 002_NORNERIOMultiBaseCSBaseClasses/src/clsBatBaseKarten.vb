@@ -250,16 +250,16 @@ Public Class clsBatBaseKarten
   Private Sub AddFields()
     Dim initX As Integer = GetInitX()
     Dim initY As Integer = GetInitY()
-    PDF.Functions.DrawTextBox(_Writer, "Art:", initX + 11, initY + 6, initX + 30, initY + 15, "Helvetica-Bold", 0, 10, 0, PDF.Enums.FontStyle.Regular, 13, 0)
-    PDF.Functions.DrawTextBox(_Writer, "Sex/Alter:", initX + 69, initY + 6, initX + 90, initY + 15, "Helvetica-Bold", 0, 10, 0, PDF.Enums.FontStyle.Regular, 13, 0)
-    PDF.Functions.DrawTextBox(_Writer, "Ringnr.:", initX + 106, initY + 6, initX + 120, initY + 15, "Helvetica-Bold", 0, 10, 0, PDF.Enums.FontStyle.Regular, 13, 0)
-    PDF.Functions.DrawTextBox(_Writer, "Beringt am: " & vbCrLf & "in:" & vbCrLf & "von:", initX + 19, initY + 16, initX + 36, initY + 30, "Helvetica-Bold", 2, 8, 0, PDF.Enums.FontStyle.Regular, 13, 0)
-    PDF.Functions.DrawTextBox(_Writer, "Funddaten:", initX + 11, initY + 35, initX + 90, initY + 43, "Helvetica-Bold", 0, 10, 0, PDF.Enums.FontStyle.Regular, 13, 0)
-    PDF.Functions.DrawTextBox(_Writer, "Gefunden am: " & vbCrLf & "in:" & vbCrLf & "von:", initX + 10, initY + 43, initX + 36, initY + 60, "Helvetica-Bold", 2, 8, 0, PDF.Enums.FontStyle.Regular, 13, 0)
-    PDF.Functions.DrawTextBox(_Writer, "Flugstrecke: " & vbCrLf & "Flugrichtung:" & vbCrLf & "Zeitdifferenz:", initX + 10, initY + 62, initX + 36, initY + 90, "Helvetica-Bold", 2, 8, 0, PDF.Enums.FontStyle.Regular, 13, 0)
-    PDF.Functions.DrawTextBox(_Writer, "Bemerkung: ", initX + 10, initY + 79, initX + 36, initY + 90, "Helvetica-Bold", 2, 8, 0, PDF.Enums.FontStyle.Regular, 13, 0)
-    PDF.Functions.DrawTextBox(_Writer, "UA-Länge: ", initX + 10, initY + 92, initX + 52, initY + 100, "Helvetica-Bold", 2, 8, 0, PDF.Enums.FontStyle.Regular, 13, 0)
-    PDF.Functions.DrawTextBox(_Writer, "Gewicht: ", initX + 10, initY + 92, initX + 97, initY + 100, "Helvetica-Bold", 2, 8, 0, PDF.Enums.FontStyle.Regular, 13, 0)
+    PDF.Functions.DrawTextBox(_Writer, "Art:", initX + 11, initY + 6, initX + 30, initY + 15, "Helvetica-Bold", 0, 10, 0, PDF.Enums.FontStyle.NORMAL, 13, 0)
+    PDF.Functions.DrawTextBox(_Writer, "Sex/Alter:", initX + 69, initY + 6, initX + 90, initY + 15, "Helvetica-Bold", 0, 10, 0, PDF.Enums.FontStyle.NORMAL, 13, 0)
+    PDF.Functions.DrawTextBox(_Writer, "Ringnr.:", initX + 106, initY + 6, initX + 120, initY + 15, "Helvetica-Bold", 0, 10, 0, PDF.Enums.FontStyle.NORMAL, 13, 0)
+    PDF.Functions.DrawTextBox(_Writer, "Beringt am: " & vbCrLf & "in:" & vbCrLf & "von:", initX + 19, initY + 16, initX + 36, initY + 30, "Helvetica-Bold", 2, 8, 0, PDF.Enums.FontStyle.NORMAL, 13, 0)
+    PDF.Functions.DrawTextBox(_Writer, "Funddaten:", initX + 11, initY + 35, initX + 90, initY + 43, "Helvetica-Bold", 0, 10, 0, PDF.Enums.FontStyle.NORMAL, 13, 0)
+    PDF.Functions.DrawTextBox(_Writer, "Gefunden am: " & vbCrLf & "in:" & vbCrLf & "von:", initX + 10, initY + 43, initX + 36, initY + 60, "Helvetica-Bold", 2, 8, 0, PDF.Enums.FontStyle.NORMAL, 13, 0)
+    PDF.Functions.DrawTextBox(_Writer, "Flugstrecke: " & vbCrLf & "Flugrichtung:" & vbCrLf & "Zeitdifferenz:", initX + 10, initY + 62, initX + 36, initY + 90, "Helvetica-Bold", 2, 8, 0, PDF.Enums.FontStyle.NORMAL, 13, 0)
+    PDF.Functions.DrawTextBox(_Writer, "Bemerkung: ", initX + 10, initY + 79, initX + 36, initY + 90, "Helvetica-Bold", 2, 8, 0, PDF.Enums.FontStyle.NORMAL, 13, 0)
+    PDF.Functions.DrawTextBox(_Writer, "UA-Länge: ", initX + 10, initY + 92, initX + 52, initY + 100, "Helvetica-Bold", 2, 8, 0, PDF.Enums.FontStyle.NORMAL, 13, 0)
+    PDF.Functions.DrawTextBox(_Writer, "Gewicht: ", initX + 10, initY + 92, initX + 97, initY + 100, "Helvetica-Bold", 2, 8, 0, PDF.Enums.FontStyle.NORMAL, 13, 0)
   End Sub
   Private Sub AddData(ByVal oBeringungen As clsBatBaseBeobachtungen, ByVal GUID_Daten As String)
     Dim initX As Integer = GetInitX()
@@ -288,12 +288,12 @@ Public Class clsBatBaseKarten
 
     ' Species comes from the ringing record when one exists, otherwise from the matched record.
     If oBeringungen.Beringung_Data.GUID_Daten.Trim <> "" Then
-      PDF.Functions.DrawTextBox(_Writer, oBeringungen.Beringung_Data.Art.Art_Wissenschaftlich, initX + 19, initY + 6, initX + 67, initY + 12, "Helvetica-Bold", 0, 10, 0, PDF.Enums.FontStyle.Regular, 13, 0)
-      PDF.Functions.DrawTextBox(_Writer, oBeringungen.Beringung_Data.Art.Art_Deutsch, initX + 19, initY + 9, initX + 67, initY + 20, "Helvetica", 0, 6, 0, PDF.Enums.FontStyle.Regular, 13, 0)
+      PDF.Functions.DrawTextBox(_Writer, oBeringungen.Beringung_Data.Art.Art_Wissenschaftlich, initX + 19, initY + 6, initX + 67, initY + 12, "Helvetica-Bold", 0, 10, 0, PDF.Enums.FontStyle.NORMAL, 13, 0)
+      PDF.Functions.DrawTextBox(_Writer, oBeringungen.Beringung_Data.Art.Art_Deutsch, initX + 19, initY + 9, initX + 67, initY + 20, "Helvetica", 0, 6, 0, PDF.Enums.FontStyle.NORMAL, 13, 0)
     Else
       If Not oBeringung Is Nothing Then
-        PDF.Functions.DrawTextBox(_Writer, oBeringung.Art.Art_Wissenschaftlich, initX + 19, initY + 6, initX + 67, initY + 12, "Helvetica-Bold", 0, 10, 0, PDF.Enums.FontStyle.Regular, 13, 0)
-        PDF.Functions.DrawTextBox(_Writer, oBeringung.Art.Art_Deutsch, initX + 19, initY + 9, initX + 67, initY + 20, "Helvetica", 0, 6, 0, PDF.Enums.FontStyle.Regular, 13, 0)
+        PDF.Functions.DrawTextBox(_Writer, oBeringung.Art.Art_Wissenschaftlich, initX + 19, initY + 6, initX + 67, initY + 12, "Helvetica-Bold", 0, 10, 0, PDF.Enums.FontStyle.NORMAL, 13, 0)
+        PDF.Functions.DrawTextBox(_Writer, oBeringung.Art.Art_Deutsch, initX + 19, initY + 9, initX + 67, initY + 20, "Helvetica", 0, 6, 0, PDF.Enums.FontStyle.NORMAL, 13, 0)
       End If
     End If
 
@@ -327,10 +327,10 @@ Public Class clsBatBaseKarten
       End If
     End If
     If strValue.Trim = "" Then strValue = "k.A."
-    PDF.Functions.DrawTextBox(_Writer, strValue, initX + 87, initY + 6, initX + 105, initY + 15, "Helvetica-Bold", 0, 10, 0, PDF.Enums.FontStyle.Regular, 13, 0)
+    PDF.Functions.DrawTextBox(_Writer, strValue, initX + 87, initY + 6, initX + 105, initY + 15, "Helvetica-Bold", 0, 10, 0, PDF.Enums.FontStyle.NORMAL, 13, 0)
     ' The ring number comes from the collection, so ringing and recovery cards print the same
     ' number.
-    PDF.Functions.DrawTextBox(_Writer, oBeringungen.Ringnummer, initX + 120, initY + 6, initX + 137, initY + 15, "Helvetica-Bold", 2, 10, 0, PDF.Enums.FontStyle.Regular, 13, 0)
+    PDF.Functions.DrawTextBox(_Writer, oBeringungen.Ringnummer, initX + 120, initY + 6, initX + 137, initY + 15, "Helvetica-Bold", 2, 10, 0, PDF.Enums.FontStyle.NORMAL, 13, 0)
 
     strValue = ""
     If oBeringungen.Beringung_Data.GUID_Daten.Trim <> "" Then
@@ -342,11 +342,11 @@ Public Class clsBatBaseKarten
     Else
       strValue = "keine Beringung vorhanden"
     End If
-    PDF.Functions.DrawTextBox(_Writer, strValue, initX + 38, initY + 16, initX + 115, initY + 30, "Helvetica", 0, 8, 0, PDF.Enums.FontStyle.Regular, 13, 0)
+    PDF.Functions.DrawTextBox(_Writer, strValue, initX + 38, initY + 16, initX + 115, initY + 30, "Helvetica", 0, 8, 0, PDF.Enums.FontStyle.NORMAL, 13, 0)
     strValue2 = oBeringungen.Beringung_Data.Beringergemeinschaft
     If strValue2.Trim <> "" Then
-      PDF.Functions.DrawTextBox(_Writer, "Beringergem.: ", initX + 10, initY + 29, initX + 36, initY + 40, "Helvetica", 2, 6, 0, PDF.Enums.FontStyle.Regular, 13, 0)
-      PDF.Functions.DrawTextBox(_Writer, strValue2, initX + 38, initY + 29, initX + 135, initY + 40, "Helvetica", 0, 6, 0, PDF.Enums.FontStyle.Regular, 13, 0)
+      PDF.Functions.DrawTextBox(_Writer, "Beringergem.: ", initX + 10, initY + 29, initX + 36, initY + 40, "Helvetica", 2, 6, 0, PDF.Enums.FontStyle.NORMAL, 13, 0)
+      PDF.Functions.DrawTextBox(_Writer, strValue2, initX + 38, initY + 29, initX + 135, initY + 40, "Helvetica", 0, 6, 0, PDF.Enums.FontStyle.NORMAL, 13, 0)
     End If
     ' Coordinates count as missing only when both are exactly 0. x is printed as longitude (E or W
     ' by sign) and y as latitude (N or S). A part whose conversion fails is left out.
@@ -369,7 +369,7 @@ Public Class clsBatBaseKarten
           strValue &= "N" & vbCrLf
         End If
       End If
-      PDF.Functions.DrawTextBox(_Writer, strValue, initX + 110, initY + 20, initX + 135, initY + 30, "Helvetica", 2, 8, 0, PDF.Enums.FontStyle.Regular, 13, 0)
+      PDF.Functions.DrawTextBox(_Writer, strValue, initX + 110, initY + 20, initX + 135, initY + 30, "Helvetica", 2, 8, 0, PDF.Enums.FontStyle.NORMAL, 13, 0)
     End If
 
     If intWFNum > 0 Then
@@ -378,7 +378,7 @@ Public Class clsBatBaseKarten
       Else
         strValue = "keine Beringung vorhanden"
       End If
-      PDF.Functions.DrawTextBox(_Writer, strValue, initX + 80, initY + 35, initX + 137, initY + 43, "Helvetica-Bold", 2, 6, 0, PDF.Enums.FontStyle.Regular, 13, 0)
+      PDF.Functions.DrawTextBox(_Writer, strValue, initX + 80, initY + 35, initX + 137, initY + 43, "Helvetica-Bold", 2, 6, 0, PDF.Enums.FontStyle.NORMAL, 13, 0)
 
       strValue = ""
       If oBeringung.GUID_Daten.Trim <> "" Then
@@ -388,11 +388,11 @@ Public Class clsBatBaseKarten
         strValue &= vbCrLf
         strValue &= oBeringung.Ortsbezeichnung & vbCrLf & oBeringung.Beobachter
       End If
-      PDF.Functions.DrawTextBox(_Writer, strValue, initX + 38, initY + 43, initX + 115, initY + 65, "Helvetica", 0, 8, 0, PDF.Enums.FontStyle.Regular, 13, 0)
+      PDF.Functions.DrawTextBox(_Writer, strValue, initX + 38, initY + 43, initX + 115, initY + 65, "Helvetica", 0, 8, 0, PDF.Enums.FontStyle.NORMAL, 13, 0)
       strValue2 = oBeringung.Beringergemeinschaft
       If strValue2.Trim <> "" Then
-        PDF.Functions.DrawTextBox(_Writer, "Beringergem.: ", initX + 10, initY + 56, initX + 36, initY + 65, "Helvetica", 2, 6, 0, PDF.Enums.FontStyle.Regular, 13, 0)
-        PDF.Functions.DrawTextBox(_Writer, strValue2, initX + 38, initY + 56, initX + 135, initY + 65, "Helvetica", 0, 6, 0, PDF.Enums.FontStyle.Regular, 13, 0)
+        PDF.Functions.DrawTextBox(_Writer, "Beringergem.: ", initX + 10, initY + 56, initX + 36, initY + 65, "Helvetica", 2, 6, 0, PDF.Enums.FontStyle.NORMAL, 13, 0)
+        PDF.Functions.DrawTextBox(_Writer, strValue2, initX + 38, initY + 56, initX + 135, initY + 65, "Helvetica", 0, 6, 0, PDF.Enums.FontStyle.NORMAL, 13, 0)
       End If
       If oBeringung.xWGS84 <> 0 Or oBeringung.yWGS84 <> 0 Then
         strValue = ""
@@ -413,7 +413,7 @@ Public Class clsBatBaseKarten
             strValue &= "N" & vbCrLf
           End If
         End If
-        PDF.Functions.DrawTextBox(_Writer, strValue, initX + 110, initY + 45, initX + 135, initY + 55, "Helvetica", 2, 8, 0, PDF.Enums.FontStyle.Regular, 13, 0)
+        PDF.Functions.DrawTextBox(_Writer, strValue, initX + 110, initY + 45, initX + 135, initY + 55, "Helvetica", 2, 8, 0, PDF.Enums.FontStyle.NORMAL, 13, 0)
       End If
 
       ' A time difference of "000000" means no flight data, so distance, direction and time are
@@ -424,14 +424,14 @@ Public Class clsBatBaseKarten
         strValue = Format((oBeringung.Zusatz.Flugstrecke / 1000), "0.0 km") & vbCrLf
         strValue &= oBeringung.Zusatz.Flugrichtung & vbCrLf
         strValue &= oBeringung.Zusatz.Zeitdifferenz_Text
-        PDF.Functions.DrawTextBox(_Writer, strValue, initX + 38, initY + 62, initX + 115, initY + 90, "Helvetica", 0, 8, 0, PDF.Enums.FontStyle.Regular, 13, 0)
+        PDF.Functions.DrawTextBox(_Writer, strValue, initX + 38, initY + 62, initX + 115, initY + 90, "Helvetica", 0, 8, 0, PDF.Enums.FontStyle.NORMAL, 13, 0)
       End If
     End If
 
-    PDF.Functions.DrawTextBox(_Writer, oBeringung.Bemerkung, initX + 38, initY + 80.5, initX + 135, initY + 94, "Helvetica", 0, 6, 0, PDF.Enums.FontStyle.Regular, 8, 0)
+    PDF.Functions.DrawTextBox(_Writer, oBeringung.Bemerkung, initX + 38, initY + 80.5, initX + 135, initY + 94, "Helvetica", 0, 6, 0, PDF.Enums.FontStyle.NORMAL, 8, 0)
 
-    PDF.Functions.DrawTextBox(_Writer, Format(oBeringung.LenUnterarm, "0.0 mm"), initX + 55, initY + 92, initX + 80, initY + 100, "Helvetica", 0, 8, 0, PDF.Enums.FontStyle.Regular, 13, 0)
-    PDF.Functions.DrawTextBox(_Writer, Format(oBeringung.Masse, "0.0 g"), initX + 100, initY + 92, initX + 135, initY + 100, "Helvetica", 0, 8, 0, PDF.Enums.FontStyle.Regular, 13, 0)
+    PDF.Functions.DrawTextBox(_Writer, Format(oBeringung.LenUnterarm, "0.0 mm"), initX + 55, initY + 92, initX + 80, initY + 100, "Helvetica", 0, 8, 0, PDF.Enums.FontStyle.NORMAL, 13, 0)
+    PDF.Functions.DrawTextBox(_Writer, Format(oBeringung.Masse, "0.0 g"), initX + 100, initY + 92, initX + 135, initY + 100, "Helvetica", 0, 8, 0, PDF.Enums.FontStyle.NORMAL, 13, 0)
 
     ' Earlier ring numbers are joined with ", " and shown only when the joined text is not blank.
     If oBeringungen.AlteRingnummern.Count > 0 Then
@@ -444,8 +444,8 @@ Public Class clsBatBaseKarten
         End If
       Next
       If strAlteRingnummern.ToString.Trim <> "" Then
-        PDF.Functions.DrawTextBox(_Writer, "Alte RingNr", initX + 110, initY + 79, initX + 127, initY + 90, "Helvetica-Bold", 0, 8, 0, PDF.Enums.FontStyle.Regular, 13, 0)
-        PDF.Functions.DrawTextBox(_Writer, strAlteRingnummern.ToString, initX + 110, initY + 84, initX + 127, initY + 100, "Helvetica", 0, 8, 0, PDF.Enums.FontStyle.Regular, 13, 0)
+        PDF.Functions.DrawTextBox(_Writer, "Alte RingNr", initX + 110, initY + 79, initX + 127, initY + 90, "Helvetica-Bold", 0, 8, 0, PDF.Enums.FontStyle.NORMAL, 13, 0)
+        PDF.Functions.DrawTextBox(_Writer, strAlteRingnummern.ToString, initX + 110, initY + 84, initX + 127, initY + 100, "Helvetica", 0, 8, 0, PDF.Enums.FontStyle.NORMAL, 13, 0)
       End If
     End If
 

@@ -31,10 +31,10 @@ Partial Public Class clsBeobachtung
 
   Private _HasChangesUserRefData As Boolean
 
-  Private _CanStoreErrors As List(Of String)
+  Private _CanStoreErrors As New List(Of String)
 
-  Private _JoinChanges As Dictionary(Of String, String)
-  Private _UserDetails As Dictionary(Of String, String)
+  Private _JoinChanges As New Dictionary(Of String, String)
+  Private _UserDetails As New Dictionary(Of String, String)
 
   ''' <summary>
   ''' Tracks whether raster values have been calculated for the current coordinates.

@@ -252,7 +252,7 @@ Partial Public Class clsBeobachtungenList
         End If
 
         ' Nicht eingepflegte Arten von der Wertesichtbarkeit (Funktion) ausschließen
-        If _App.NetObjects.Functions(CInt(NZ(DR("ID_Art"), 0))) Then
+        If _App.NetObjects.Functions.IsDummyArt(CInt(NZ(DR("ID_Art"), 0))) Then
           If ArtDeutschAvailable Then
             DR("Art_Deutsch") = "Nicht eingepflegte Art: " & NZ(DR("DummyArt"), "")
           End If

@@ -19,7 +19,7 @@ Public Class clsCloudBirdBase
             _MBCS_BirdBase.Proxy = Proxy.Proxy
             ' In milliseconds, so 5 seconds. Proxy and timeout are set on every call.
             _MBCS_BirdBase.Timeout = 5000
-            Return _MBCS_BirdBase.CountMeldungen(MBCS_BirdBase.eWorkStatus.Offen)
+            Return _MBCS_BirdBase.CountMeldungen(eWorkStatus.Offen)
         Catch ex As Exception
             _LastException = ex
             Return Nothing

@@ -298,6 +298,7 @@ Partial Public Class clsComboBoxDatasets
         CheckGroups = 180
 
 
+        auto = 0
     End Enum
 
 #End Region

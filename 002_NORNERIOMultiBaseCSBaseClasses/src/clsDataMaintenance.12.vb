@@ -38,7 +38,7 @@ Partial Public Class clsDataMaintenance
                 SetProgressData("Details ohne Beobachtung entfernen... Bitte warten...")
                 ' DoEvents lets the form show the new progress text before the long-running delete
                 ' blocks the thread.
-                Application.DoEvents()
+                System.Windows.Forms.Application.DoEvents()
                 ' A result of -1 ends the whole maintenance with False, and the later steps don't
                 ' run.
                 If _App.NetObjects.Access.DeleteRows(DataBase.OLEDBConnection, "tblDetails", "GUID_Daten IS NULL", 1000, DataBase.CommandTimeOut, DataBase.OLEDBTransaction, Progress, False, True, False) = -1 Then Return False
@@ -53,7 +53,7 @@ Partial Public Class clsDataMaintenance
             If AnzahlDaten > 0 Then
                 RaiseEvent LogAction("DoWork_Beobachtungen_Details: Details ohne vorhandene GUID_Daten löschen (" & AnzahlDaten & ")")
                 SetProgressData("Details ohne Beobachtung entfernen... Bitte warten...")
-                Application.DoEvents()
+                System.Windows.Forms.Application.DoEvents()
                 If _App.NetObjects.Access.DeleteRows(DataBase.OLEDBConnection, "tblDetails", "GUID_Details IN (" & DetailsSQL & ")", 1000, DataBase.CommandTimeOut, DataBase.OLEDBTransaction, Progress, False, True, False) = -1 Then Return False
             End If
 
@@ -62,14 +62,14 @@ Partial Public Class clsDataMaintenance
             If AnzahlDaten > 0 Then
                 RaiseEvent LogAction("DoWork_Beobachtungen_Details: Benutzer-Details in vordefinierte Details vom Typ String umwandeln (" & AnzahlDaten & ")")
                 SetProgressData("Zusatzfelder (Text) werden geprüft... Bitte warten...")
-                Application.DoEvents()
+                System.Windows.Forms.Application.DoEvents()
 
                 ' The change date is stamped before the UPDATE because the update sets UserItem to
                 ' NULL. Run afterwards, this query would find no rows and the owning observations
                 ' would keep their old change date.
                 Call clsGlobalFunctions.UpdateChangeDateByGUID(_App, clsCloudTables.eCloudTables.tblDaten, "", "SELECT GUID_Daten AS GUID_Daten FROM tblDetails WHERE UserItem IN (SELECT UserField FROM tblUserFields WHERE ID_DT = 1) AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)")
                 Select Case _App.NetObjects.Access.DBMS(DataBase.OLEDBConnection)
-                    Case Enums.eDBMS.eAccess
+                    Case eDBMS.eAccess
                         ' Access uses the joined UPDATE form. Other systems set ID_UF through a
                         ' correlated subquery on UserField.
                         DetailsSQL = "UPDATE tblDetails LEFT JOIN tblUserFields ON tblDetails.UserItem = tblUserFields.UserField SET tblDetails.UserItem=NULL, tblDetails.ID_UF=[tbluserFields].[ID_UF] WHERE (((tblUserFields.ID_DT)=1))"
@@ -85,14 +85,14 @@ Partial Public Class clsDataMaintenance
             Select Case DataBase.DBMS
                 ' Each system has its own NULL-or-empty test. The same test is repeated in the
                 ' stamp and delete statements below.
-                Case Enums.eDBMS.ePostGreSQL
+                Case eDBMS.ePostGreSQL
                     AnzahlDaten = _App.NetObjects.Access.DCount(DataBase.OLEDBConnection, "*", "tblDetails", "COALESCE(Wert,'')='' AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)", DataBase.CommandTimeOut, DataBase.OLEDBTransaction, True)
-                Case Enums.eDBMS.eOracle
+                Case eDBMS.eOracle
                     ' Oracle stores '' as NULL, so comparing with '' never matches. NVL maps NULL
                     ' to a single space and compares with that, which also catches values that are
                     ' exactly one space.
                     AnzahlDaten = _App.NetObjects.Access.DCount(DataBase.OLEDBConnection, "*", "tblDetails", "NVL(Wert,' ')=' ' AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)", DataBase.CommandTimeOut, DataBase.OLEDBTransaction, True)
-                Case Enums.eDBMS.eSQLServer
+                Case eDBMS.eSQLServer
                     AnzahlDaten = _App.NetObjects.Access.DCount(DataBase.OLEDBConnection, "*", "tblDetails", "ISNULL(Wert,'')='' AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)", DataBase.CommandTimeOut, DataBase.OLEDBTransaction, True)
                 Case Else
                     AnzahlDaten = _App.NetObjects.Access.DCount(DataBase.OLEDBConnection, "*", "tblDetails", "(Wert IS NULL OR Wert='') AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)", DataBase.CommandTimeOut, DataBase.OLEDBTransaction, True)
@@ -100,18 +100,18 @@ Partial Public Class clsDataMaintenance
             If AnzahlDaten > 0 Then
                 RaiseEvent LogAction("DoWork_Beobachtungen_Details: Details ohne Wert löschen (" & AnzahlDaten & ")")
                 SetProgressData("Leere Details entfernen... Bitte warten...")
-                Application.DoEvents()
+                System.Windows.Forms.Application.DoEvents()
                 Select Case DataBase.DBMS
-                    Case Enums.eDBMS.ePostGreSQL
+                    Case eDBMS.ePostGreSQL
                         ' In every branch the change date is stamped before DeleteRows, while the
                         ' empty rows still exist to select GUID_Daten from. The stamp query and
                         ' the delete condition must stay identical within a branch.
                         Call clsGlobalFunctions.UpdateChangeDateByGUID(_App, clsCloudTables.eCloudTables.tblDaten, "", "SELECT GUID_Daten AS GUID_Daten FROM tblDetails WHERE COALESCE(Wert,'')='' AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)")
                         If _App.NetObjects.Access.DeleteRows(DataBase.OLEDBConnection, "tblDetails", "COALESCE(Wert,'')='' AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)", 1000, DataBase.CommandTimeOut, DataBase.OLEDBTransaction, Progress, False, True, False) = -1 Then Return False
-                    Case Enums.eDBMS.eOracle
+                    Case eDBMS.eOracle
                         Call clsGlobalFunctions.UpdateChangeDateByGUID(_App, clsCloudTables.eCloudTables.tblDaten, "", "SELECT GUID_Daten AS GUID_Daten FROM tblDetails WHERE NVL(Wert,' ')=' ' AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)")
                         If _App.NetObjects.Access.DeleteRows(DataBase.OLEDBConnection, "tblDetails", "NVL(Wert,' ')=' ' AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)", 1000, DataBase.CommandTimeOut, DataBase.OLEDBTransaction, Progress, False, True, False) = -1 Then Return False
-                    Case Enums.eDBMS.eSQLServer
+                    Case eDBMS.eSQLServer
                         Call clsGlobalFunctions.UpdateChangeDateByGUID(_App, clsCloudTables.eCloudTables.tblDaten, "", "SELECT GUID_Daten AS GUID_Daten FROM tblDetails WHERE ISNULL(Wert,'')='' AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)")
                         If _App.NetObjects.Access.DeleteRows(DataBase.OLEDBConnection, "tblDetails", "ISNULL(Wert,'')='' AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)", 1000, DataBase.CommandTimeOut, DataBase.OLEDBTransaction, Progress, False, True, False) = -1 Then Return False
                     Case Else
@@ -122,15 +122,15 @@ Partial Public Class clsDataMaintenance
 
             '' Doppelte vordefinierte Details löschen
             Select Case DataBase.DBMS
-                Case Enums.eDBMS.eSQLServer
+                Case eDBMS.eSQLServer
                     ' GUID_Daten is grouped on, so MIN only picks out the group's single value.
                     ' The cast gives the aggregate a text type, with the length chosen per system.
                     DetailsSQL = "SELECT * FROM (SELECT MIN(ID_UF) AS ID_UF, MIN(CAST(GUID_Daten AS VARCHAR(36))) AS GUID_Daten, COUNT(*) AS Anzahl FROM tblDetails WHERE ID_UF > 0 AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0) GROUP BY GUID_Daten,ID_UF) A WHERE (A.Anzahl > 1)"
-                Case Enums.eDBMS.ePostGreSQL
+                Case eDBMS.ePostGreSQL
                     DetailsSQL = "SELECT * FROM (SELECT MIN(ID_UF) AS ID_UF, MIN(CAST(GUID_Daten AS CHARACTER VARYING(36))) AS GUID_Daten, COUNT(*) AS Anzahl FROM tblDetails WHERE ID_UF > 0 AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0) GROUP BY GUID_Daten,ID_UF) A WHERE (A.Anzahl > 1)"
-                Case Enums.eDBMS.eSQLServerCompact
+                Case eDBMS.eSQLServerCompact
                     DetailsSQL = "SELECT * FROM (SELECT MIN(ID_UF) AS ID_UF, MIN(CAST(GUID_Daten AS NVARCHAR(36))) AS GUID_Daten, COUNT(*) AS Anzahl FROM tblDetails WHERE ID_UF > 0 AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0) GROUP BY GUID_Daten,ID_UF) A WHERE (A.Anzahl > 1)"
-                Case Enums.eDBMS.eOracle
+                Case eDBMS.eOracle
                     DetailsSQL = "SELECT * FROM (SELECT MIN(ID_UF) AS ID_UF, MIN(CAST(GUID_Daten AS VARCHAR(38))) AS GUID_Daten, COUNT(*) AS Anzahl FROM tblDetails WHERE ID_UF > 0 AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0) GROUP BY GUID_Daten,ID_UF) A WHERE (A.Anzahl > 1)"
                 Case Else
                     DetailsSQL = "SELECT * FROM (SELECT MIN(ID_UF) AS ID_UF, MIN(GUID_Daten) AS GUID_Daten, COUNT(*) AS Anzahl FROM tblDetails WHERE ID_UF > 0 AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0) GROUP BY GUID_Daten,ID_UF) A WHERE (A.Anzahl > 1)"
@@ -174,7 +174,7 @@ Partial Public Class clsDataMaintenance
                                 ' the survivor. The DELETE keeps only GUIDDetails, so it must be
                                 ' filled before this point.
                                 Select Case DataBase.DBMS
-                                    Case Enums.eDBMS.eOracle
+                                    Case eDBMS.eOracle
                                         _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "DELETE FROM tblDetails WHERE GUID_Daten=" & FormatGUID(GUIDDaten, DataBase.OLEDBConnection, ",", True) & " AND ID_UF=" & IDUF & " AND GUID_Details <> " & FormatGUID(GUIDDetails, DataBase.OLEDBConnection, ",", True), DataBase.CommandTimeOut, DataBase.OLEDBTransaction, True)
                                         ' Single quotes are doubled so the merged text stays
                                         ' inside the SQL string literal.
@@ -198,13 +198,13 @@ Partial Public Class clsDataMaintenance
 
             '' Doppelte benutzerdefinierte Details löschen
             Select Case DataBase.DBMS
-                Case Enums.eDBMS.eSQLServer
+                Case eDBMS.eSQLServer
                     DetailsSQL = "SELECT * FROM (SELECT MIN(UserItem) AS UserItem, MIN(CAST(GUID_Daten AS VARCHAR(36))) AS GUID_Daten, COUNT(*) AS Anzahl FROM tblDetails WHERE NOT UserItem IS NULL AND UserItem <> '' AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0) GROUP BY GUID_Daten,UserItem) A WHERE (A.Anzahl > 1)"
-                Case Enums.eDBMS.ePostGreSQL
+                Case eDBMS.ePostGreSQL
                     DetailsSQL = "SELECT * FROM (SELECT MIN(UserItem) AS UserItem, MIN(CAST(GUID_Daten AS CHARACTER VARYING(36))) AS GUID_Daten, COUNT(*) AS Anzahl FROM tblDetails WHERE NOT UserItem IS NULL AND UserItem <> '' AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0) GROUP BY GUID_Daten,UserItem) A WHERE (A.Anzahl > 1)"
-                Case Enums.eDBMS.eSQLServerCompact
+                Case eDBMS.eSQLServerCompact
                     DetailsSQL = "SELECT * FROM (SELECT MIN(UserItem) AS UserItem, MIN(CAST(GUID_Daten AS NVARCHAR(36))) AS GUID_Daten, COUNT(*) AS Anzahl FROM tblDetails WHERE NOT UserItem IS NULL AND UserItem <> '' AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0) GROUP BY GUID_Daten,UserItem) A WHERE (A.Anzahl > 1)"
-                Case Enums.eDBMS.eOracle
+                Case eDBMS.eOracle
                     ' Oracle leaves out UserItem <> '' because Oracle treats '' as NULL. That
                     ' comparison would then never be true and would drop every row; NOT UserItem
                     ' IS NULL already covers the empty case.
@@ -223,7 +223,7 @@ Partial Public Class clsDataMaintenance
                         ' the fetch and the delete.
                         StringHash = CStr(Row("UserItem"))
                         Select Case DataBase.DBMS
-                            Case Enums.eDBMS.eOracle
+                            Case eDBMS.eOracle
                                 ' Oracle and PostgreSQL match UserItem without regard to case here
                                 ' and in the DELETE below; other systems use plain equality. The
                                 ' fetch and the DELETE must use the same comparison, or merged
@@ -232,7 +232,7 @@ Partial Public Class clsDataMaintenance
                                 ' the other casing too, and the later group then finds only the
                                 ' survivor.
                                 _DataSetDetail = _App.NetObjects.Access.GetDataSet(DataBase.OLEDBConnection, "SELECT * FROM tblDetails WHERE GUID_Daten=" & FormatGUID(GUIDDaten, DataBase.OLEDBConnection, ",", True) & " AND UPPER(UserItem)=UPPER('" & StringHash.Replace("'", "''") & "')", DataBase.CommandTimeOut, False, DataBase.OLEDBTransaction, True, 0)
-                            Case Enums.eDBMS.ePostGreSQL
+                            Case eDBMS.ePostGreSQL
                                 _DataSetDetail = _App.NetObjects.Access.GetDataSet(DataBase.OLEDBConnection, "SELECT * FROM tblDetails WHERE GUID_Daten=" & FormatGUID(GUIDDaten, DataBase.OLEDBConnection, ",", True) & " AND UPPER(UserItem)=UPPER('" & StringHash.Replace("'", "''") & "')", DataBase.CommandTimeOut, False, DataBase.OLEDBTransaction, True, 0)
                             Case Else
                                 _DataSetDetail = _App.NetObjects.Access.GetDataSet(DataBase.OLEDBConnection, "SELECT * FROM tblDetails WHERE GUID_Daten=" & FormatGUID(GUIDDaten, DataBase.OLEDBConnection, ",", True) & " AND UserItem='" & StringHash.Replace("'", "''") & "'", DataBase.CommandTimeOut, False, DataBase.OLEDBTransaction, True, 0)
@@ -254,10 +254,10 @@ Partial Public Class clsDataMaintenance
                                     End If
                                 Next
                                 Select Case DataBase.DBMS
-                                    Case Enums.eDBMS.eOracle
+                                    Case eDBMS.eOracle
                                         _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "DELETE FROM tblDetails WHERE GUID_Daten=" & FormatGUID(GUIDDaten, DataBase.OLEDBConnection, ",", True) & " AND UPPER(UserItem)=UPPER('" & StringHash.Replace("'", "''") & "') AND GUID_Details <> " & FormatGUID(GUIDDetails, DataBase.OLEDBConnection, ",", True), DataBase.CommandTimeOut, DataBase.OLEDBTransaction, True)
                                         _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE tblDetails SET Wert='" & sb.ToString.Replace("'", "''") & "' WHERE GUID_Details=" & FormatGUID(GUIDDetails, DataBase.OLEDBConnection, ",", True), DataBase.CommandTimeOut, DataBase.OLEDBTransaction, True)
-                                    Case Enums.eDBMS.ePostGreSQL
+                                    Case eDBMS.ePostGreSQL
                                         _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "DELETE FROM tblDetails WHERE GUID_Daten=" & FormatGUID(GUIDDaten, DataBase.OLEDBConnection, ",", True) & " AND UPPER(UserItem)=UPPER('" & StringHash.Replace("'", "''") & "') AND GUID_Details <> " & FormatGUID(GUIDDetails, DataBase.OLEDBConnection, ",", True), DataBase.CommandTimeOut, DataBase.OLEDBTransaction, True)
                                         _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE tblDetails SET Wert='" & sb.ToString.Replace("'", "''") & "' WHERE GUID_Details=" & FormatGUID(GUIDDetails, DataBase.OLEDBConnection, ",", True), DataBase.CommandTimeOut, DataBase.OLEDBTransaction, True)
                                     Case Else

@@ -132,10 +132,10 @@ Partial Public Class clsDataMaintenance
     If WhereClause_BatBase.Trim() <> "" Then
       'Die Seriennummer ist als zusätzliches Kriterium definiert und wird in der Suche verwendet
       SQLQuery = "SELECT tblDaten.Ringnummer AS RingnummerNew, tblRingnummerHistory.* FROM tblRingnummerHistory INNER JOIN tblDaten ON tblRingnummerHistory.GUID_Daten=tblDaten.GUID_Daten LEFT OUTER JOIN tblDatenZusatz ON tblDaten.GUID_Daten=tblDatenZusatz.GUID_Daten " & _
-        "WHERE tblRingnummerHistory.Ringnummer IN (SELECT DISTINCT Ringnummer FROM tblDaten WHERE tblDaten.ID_AddIn=" & clsEnums.eAddInType.FM_Classic & ") AND (" & WhereClause_BatBase & ")"
+        "WHERE tblRingnummerHistory.Ringnummer IN (SELECT DISTINCT Ringnummer FROM tblDaten WHERE tblDaten.ID_AddIn=" & clsEnums.eAddInType.Fledermaus & ") AND (" & WhereClause_BatBase & ")"
     Else
       SQLQuery = "SELECT tblDaten.Ringnummer AS RingnummerNew, tblRingnummerHistory.* FROM tblRingnummerHistory INNER JOIN tblDaten ON tblRingnummerHistory.GUID_Daten=tblDaten.GUID_Daten LEFT OUTER JOIN tblDatenZusatz ON tblDaten.GUID_Daten=tblDatenZusatz.GUID_Daten " & _
-        "WHERE tblRingnummerHistory.Ringnummer IN (SELECT DISTINCT Ringnummer FROM tblDaten WHERE tblDaten.ID_AddIn=" & clsEnums.eAddInType.FM_Classic & ")"
+        "WHERE tblRingnummerHistory.Ringnummer IN (SELECT DISTINCT Ringnummer FROM tblDaten WHERE tblDaten.ID_AddIn=" & clsEnums.eAddInType.Fledermaus & ")"
     End If
     DataSet1 = _App.NetObjects.Access.GetDataSet(DataBase.OLEDBConnection, SQLQuery, DataBase.CommandTimeOut, False, DataBase.OLEDBTransaction)
     ' Both a missing result and an empty result mean there is nothing to do.
@@ -163,7 +163,7 @@ Partial Public Class clsDataMaintenance
         RingnummerNew = NZ(DataRow1("RingnummerNew"), "").ToString
         ' Quotes are doubled for the SQL literal. Only FM_Classic records that are not locked are
         ' renumbered.
-        DataSet2 = _App.NetObjects.Access.GetDataSet(DataBase.OLEDBConnection, "SELECT GUID_Daten FROM tblDaten WHERE Ringnummer='" & Replace(RingnummerOld, "'", "''") & "' AND ID_AddIn=" & clsEnums.eAddInType.FM_Classic & " AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)", DataBase.CommandTimeOut, False, DataBase.OLEDBTransaction)
+        DataSet2 = _App.NetObjects.Access.GetDataSet(DataBase.OLEDBConnection, "SELECT GUID_Daten FROM tblDaten WHERE Ringnummer='" & Replace(RingnummerOld, "'", "''") & "' AND ID_AddIn=" & clsEnums.eAddInType.Fledermaus & " AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)", DataBase.CommandTimeOut, False, DataBase.OLEDBTransaction)
         If Progress IsNot Nothing Then
           If Progress.IsCancelClicked Then
             If MessageBox.Show("Möchten Sie die Bearbeitung wirklich abbrechen?", _App.Version.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
@@ -186,7 +186,7 @@ Partial Public Class clsDataMaintenance
         End If
         ' Deleted records in tblTrash get the same renumbering and flag reset, with the same
         ' add-in and lock filters.
-        DataSet2 = _App.NetObjects.Access.GetDataSet(DataBase.OLEDBConnection, "SELECT GUID_Daten FROM tblTrash WHERE Ringnummer='" & Replace(RingnummerOld, "'", "''") & "' AND ID_AddIn=" & clsEnums.eAddInType.FM_Classic & " AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)", DataBase.CommandTimeOut, False, DataBase.OLEDBTransaction)
+        DataSet2 = _App.NetObjects.Access.GetDataSet(DataBase.OLEDBConnection, "SELECT GUID_Daten FROM tblTrash WHERE Ringnummer='" & Replace(RingnummerOld, "'", "''") & "' AND ID_AddIn=" & clsEnums.eAddInType.Fledermaus & " AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)", DataBase.CommandTimeOut, False, DataBase.OLEDBTransaction)
         If DataSet2 IsNot Nothing Then
           For Each DataRow2 In DataSet2.Tables(0).Rows
             GUID_Daten = NZ(DataRow2.Item("GUID_Daten"), "").ToString
@@ -211,7 +211,7 @@ Partial Public Class clsDataMaintenance
   ''' </summary>
   Private Function DoWork_DetailField_Rename() As Boolean
 
-    Dim frmList As New frmListSearch("", "")
+    Dim frmList As New NORNERIO.Standard.Components.Forms.DevEx.frmListSearch("", "")
     Dim DataTable_ListDetailsFields As DataTable
     Dim DataTable_ComboDetailFields As DataTable
     Dim ListRow As DataRow

@@ -26,7 +26,7 @@ Partial Public Class clsDataMaintenance
 
             ' Only these three DBMS have queries below. Any other DBMS returns True, so it counts
             ' as done with no changes.
-            Select Case _App.DataMaintenance_DB.DBMS
+            Select Case DataBase.DBMS
                 Case Enums.eDBMS.eSQLServer
                 Case Enums.eDBMS.eOracle
                 Case Enums.eDBMS.ePostGreSQL
@@ -34,7 +34,7 @@ Partial Public Class clsDataMaintenance
                     Return True
             End Select
 
-            Select Case _App.DataMaintenance_DB.DBMS
+            Select Case DataBase.DBMS
                 Case Enums.eDBMS.eSQLServer
                     sb.Append("SELECT A.* FROM (")
                     ' A missing time detail yields '', which never equals an HH:mm time. Records
@@ -73,7 +73,7 @@ Partial Public Class clsDataMaintenance
                 Case Else : Return True
             End Select
 
-            ds = _App.DataMaintenance_DB.GetDataset(sb.ToString)
+            ds = DataBase.GetDataset(sb.ToString)
 
             ' Nothing to align counts as success, and the progress setup is skipped.
             If ds.Tables(0).Rows.Count = 0 Then Return True
@@ -150,7 +150,7 @@ Partial Public Class clsDataMaintenance
             If CancelRequested Then Return True
             RaiseEvent LogAction("DoWork_UpdateUhrzeitDatumFromDetails: Start")
 
-            Select Case _App.DataMaintenance_DB.DBMS
+            Select Case DataBase.DBMS
                 Case Enums.eDBMS.eSQLServer
                 Case Enums.eDBMS.eOracle
                 Case Enums.eDBMS.ePostGreSQL
@@ -158,7 +158,7 @@ Partial Public Class clsDataMaintenance
                     Return True
             End Select
 
-            Select Case _App.DataMaintenance_DB.DBMS
+            Select Case DataBase.DBMS
                 Case Enums.eDBMS.eSQLServer
                     sb.Append("SELECT A.* FROM (")
                     sb.Append("SELECT tblDaten.GUID_Daten AS GUID_Daten, tblDaten.Datum AS Datum, ISNULL(FORMAT(Datum,'HH:mm'),'') AS Uhrzeit, ISNULL(tblDetails.Wert, '') AS Uhrzeit_Detail ")
@@ -192,7 +192,7 @@ Partial Public Class clsDataMaintenance
                 Case Else : Return True
             End Select
 
-            ds = _App.DataMaintenance_DB.GetDataset(sb.ToString)
+            ds = DataBase.GetDataset(sb.ToString)
 
             If ds.Tables(0).Rows.Count = 0 Then Return True
 

@@ -147,7 +147,7 @@ Partial Public Class clsDataMaintenance
 
 			ImageURL = ""
 
-			If Not Def.CheckService Then
+			If Def.ImageTest Is Nothing OrElse Not Def.ImageValid Then
 				Dim NewRow As DataRow = _Result_CheckWMSServices.NewRow
 				' A layer type other than these two leaves LayerTyp as DBNull.
 				Select Case Def.LayerType
@@ -177,7 +177,7 @@ Partial Public Class clsDataMaintenance
 			If _Result_CheckWMSServices.Rows.Count = 0 Then
 				MessageBox.Show("Es wurden keine nicht funktionierenden WMS-Dienste gefunden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
 			Else
-				Dim frm As New NORNERIO.Standard.Components.Forms.frmListSearch("", "")
+				Dim frm As New NORNERIO.Standard.Components.Forms.DevEx.frmListSearch("", "")
 				_App.NetObjects.Functions.SetStyle_ListSearch(frm, _App)
 				With frm
 					.SortedColumn = "Bundesland"

@@ -35,7 +35,7 @@ Partial Public Class clsDataMaintenance
         Dim sb As New Text.StringBuilder
         Dim Icon As MessageBoxIcon = MessageBoxIcon.Information
         Dim ds As DataSet
-        Dim ef As NORNERIO.Standard.Components.Forms.frmInput
+        Dim ef As NORNERIO.Standard.Components.Forms.DevEx.frmInput
         Dim ArtBezeichnung As String = ""
         Dim ArtBezeichnungDeutsch As String = ""
         Dim ArtBezeichnungWissenschaftlich As String = ""
@@ -117,9 +117,9 @@ Partial Public Class clsDataMaintenance
                 Return False
             End If
 
-            ef = New NORNERIO.Standard.Components.Forms.frmInput
+            ef = New NORNERIO.Standard.Components.Forms.DevEx.frmInput
             With ef
-                .Type = eType.ComboBox
+                .InputType = NORNERIO.Standard.Components.Forms.DevEx.frmInput.eInputType.ComboBox
                 .ClearItems()
                 .AddItem(0, "Alle Kategorien")
                 .AddItem(1, "Amphibien/Reptilien")
@@ -132,7 +132,6 @@ Partial Public Class clsDataMaintenance
 
                 .Title = _App.Version.AppTitle
                 .HeaderText = "In welcher Kategorie soll gesucht werden?"
-                .IsHeaderVisible = True
                 .Value = 0
                 ' Cancelling the category choice ends the import before any row is changed.
                 If .ShowDialog() <> DialogResult.OK Then Return False

@@ -14,7 +14,7 @@ Partial Public Class clsDataMaintenance
     ''' cancel, so the result does not tell whether anything changed.
     ''' </summary>
     Private Function DoWork_DeleteNoUsedItems(ByVal SetInvisible As Boolean) As Boolean
-        Dim objFrmBereich As Forms.frmInput
+        Dim objFrmBereich As NORNERIO.Standard.Components.Forms.DevEx.frmInput
         Dim objSQL As New System.Text.StringBuilder
         Dim colItemsToDelete As New List(Of String)
         Dim dstItems, dstZentrale As DataSet
@@ -28,7 +28,7 @@ Partial Public Class clsDataMaintenance
         ' Shared by every progress loop in this method and never reset between phases.
         Dim intProgressIntervall As Integer = 0
 
-        objFrmBereich = New Forms.frmInput
+        objFrmBereich = New NORNERIO.Standard.Components.Forms.DevEx.frmInput
         With objFrmBereich
             .Text = _App.Version.AppTitle
             If SetInvisible Then
@@ -36,11 +36,10 @@ Partial Public Class clsDataMaintenance
             Else
                 .HeaderText = "Nicht verwendete Elemente löschen"
             End If
-            .IsHeaderVisible = True
             .Label = "Bereich auswählen:"
             .LabelWidth = 150
             .IsLabelVisible = True
-            .Type = Eingabe.eType.Auswahlliste
+            .InputType = NORNERIO.Standard.Components.Forms.DevEx.frmInput.eInputType.ComboBox
             ' These keys are the values matched in Select Case below. A new category needs
             ' both an AddItem and a Case. Key 0 ends without any change.
             .AddItem(0, "- keine Auswahl -")

@@ -140,7 +140,7 @@ Partial Public Class clsDataMaintenance
 
         'siehe: CacheDetail_Update
 
-        Dim fDlg As New NORNERIO.Standard.Components.Forms.frmListSearch("", "")
+        Dim fDlg As New NORNERIO.Standard.Components.Forms.DevEx.frmListSearch("", "")
 
         Dim dtExisting As DataTable
         Dim dtNew As DataTable
@@ -382,7 +382,7 @@ Partial Public Class clsDataMaintenance
 
             sbSQL.Clear()
             ' The ring gets the Verloren usage, and Date_Changed is set to the current time.
-            sbSQL.Append("UPDATE tblRinge SET ID_Ringverwendung=" & enuRingverwendung.Verloren & ", Date_Changed=" & FormatDate(Now, DataBase.OLEDBConnection) & " ")
+            sbSQL.Append("UPDATE tblRinge SET ID_Ringverwendung=" & clsEnums.eRingverwendung.Verloren & ", Date_Changed=" & FormatDate(Now, DataBase.OLEDBConnection) & " ")
             sbSQL.Append("WHERE GUID_Ring = " & FormatGUID(cRingGUID, DataBase.OLEDBConnection))
             _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, sbSQL.ToString, DataBase.CommandTimeOut, DataBase.OLEDBTransaction)
             'Update tblDatenZusatz

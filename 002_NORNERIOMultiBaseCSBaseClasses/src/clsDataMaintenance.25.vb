@@ -37,9 +37,9 @@ Partial Public Class clsDataMaintenance
     Private Function DoWork_UpdateFFHData() As Boolean
 
         Dim sqlText As New Text.StringBuilder
-        Dim rstALL As Data.DataSet = Nothing
-        Dim rstKBS As Data.DataSet = Nothing
-        Dim rst As Data.DataSet = Nothing
+        Dim rstALL As DataSet = Nothing
+        Dim rstKBS As DataSet = Nothing
+        Dim rst As DataSet = Nothing
         Dim GUID_Bewertung As String, GUID_Ort As String, Jahr As Integer, ID_KBS As Integer, ID_Mapping As Integer, ID_DataType As Integer, ID_DataType_New As Integer, _
             ID_KBS_New As Integer, ID_KBSLRT As Integer, ID_KBSLRT_New As Integer
 
@@ -106,7 +106,7 @@ Partial Public Class clsDataMaintenance
 
                 SetProgressData("Alte FFH-Bewertungen (Arten) werden aktualisiert... Bitte warten...", 0, rstALL.Tables(0).Rows.Count, 0)
 
-                For Each rst0 As Data.DataRow In rstALL.Tables(0).Rows
+                For Each rst0 As DataRow In rstALL.Tables(0).Rows
 
                     GUID_Bewertung = NZ(rst0("GUID_Bewertung").ToString, "")
                     Jahr = NZ(rst0("Jahr"), 0)
@@ -203,7 +203,7 @@ Partial Public Class clsDataMaintenance
 
                 SetProgressData("Alte FFH-Bewertungen (LRT) werden aktualisiert... Bitte warten...", 0, rstALL.Tables(0).Rows.Count, 0)
 
-                For Each rst0 As Data.DataRow In rstALL.Tables(0).Rows
+                For Each rst0 As DataRow In rstALL.Tables(0).Rows
 
                     GUID_Bewertung = NZ(rst0("GUID_Bewertung").ToString, "")
                     Jahr = NZ(rst0("Jahr"), 0)
@@ -284,7 +284,7 @@ Partial Public Class clsDataMaintenance
 
                 SetProgressData("FFH-Bewertungen (Arten) werden aktualisiert... Bitte warten...", 0, rstALL.Tables(0).Rows.Count, 0)
 
-                For Each rst0 As Data.DataRow In rstALL.Tables(0).Rows
+                For Each rst0 As DataRow In rstALL.Tables(0).Rows
 
                     GUID_Bewertung = NZ(rst0("GUID_Bewertung").ToString, "")
                     Jahr = NZ(rst0("Jahr"), 0)
@@ -329,7 +329,7 @@ Partial Public Class clsDataMaintenance
                     ' Every fitting candidate overwrites ID_KBS_New, so with several fits the
                     ' last row returned wins. Example: Jahr 2015 with candidates 2010–2014 and
                     ' 2015–NULL skips the first (2014 < 2015) and takes the second.
-                    For Each rst1 As Data.DataRow In rstKBS.Tables(0).Rows
+                    For Each rst1 As DataRow In rstKBS.Tables(0).Rows
                         ' 33895
                         ' Es werden doppelte oder überlappende Bewertungen gelöscht 
 
@@ -438,7 +438,7 @@ Partial Public Class clsDataMaintenance
 
                 SetProgressData("FFH-Bewertungen (LRT) werden aktualisiert... Bitte warten...", 0, rstALL.Tables(0).Rows.Count, 0)
 
-                For Each rst0 As Data.DataRow In rstALL.Tables(0).Rows
+                For Each rst0 As DataRow In rstALL.Tables(0).Rows
 
                     GUID_Bewertung = NZ(rst0("GUID_Bewertung").ToString, "")
                     Jahr = NZ(rst0("Jahr"), 0)
@@ -478,7 +478,7 @@ Partial Public Class clsDataMaintenance
                     sqlText.Append($"FROM tblFFHKBSLRT WHERE Flag_Deleted=0 AND ID_Mapping = {ID_Mapping} AND ID_KBSLRT <> {ID_KBSLRT}")
                     rstKBS = DataBase.GetDataset(sqlText.ToString)
 
-                    For Each rst1 As Data.DataRow In rstKBS.Tables(0).Rows
+                    For Each rst1 As DataRow In rstKBS.Tables(0).Rows
 
                         ' Es werden doppelte oder überlappende Bewertungen gelöscht 
 
@@ -585,7 +585,7 @@ Partial Public Class clsDataMaintenance
 
                 SetProgressData("Doppelte FFH-Bewertungen (Arten) werden geprüft... Bitte warten...", 0, rstALL.Tables(0).Rows.Count, 0)
 
-                For Each rst1 As Data.DataRow In rstALL.Tables(0).Rows
+                For Each rst1 As DataRow In rstALL.Tables(0).Rows
 
                     Jahr = NZ(rst1("Jahr"), 0)
                     ID_KBS = NZ(rst1("ID_KBS"), 0)
@@ -628,7 +628,7 @@ Partial Public Class clsDataMaintenance
                     ' only when Wert, Wert_Long, Wert_Double, Wert_String and
                     ' Gutachterlich_Begruendung all match it by Is_Equal.
                     Dim bewertung_Art0 As New clsFFHBewertung(Application, GUID_Bewertung)
-                    For Each rst0 As Data.DataRow In rst.Tables(0).Rows
+                    For Each rst0 As DataRow In rst.Tables(0).Rows
 
                         Dim bewertung_Art1 As New clsFFHBewertung(Application, NZ(rst0("GUID_Bewertung"), "").ToString)
 
@@ -687,7 +687,7 @@ Partial Public Class clsDataMaintenance
 
                 SetProgressData("Doppelte FFH-Bewertungen (LRT) werden geprüft... Bitte warten...", 0, rstALL.Tables(0).Rows.Count, 0)
 
-                For Each rst1 As Data.DataRow In rstALL.Tables(0).Rows
+                For Each rst1 As DataRow In rstALL.Tables(0).Rows
 
                     Jahr = NZ(rst1("Jahr"), 0)
                     ID_KBSLRT = NZ(rst1("ID_KBSLRT"), 0)
@@ -725,7 +725,7 @@ Partial Public Class clsDataMaintenance
                     ' The kept LRT rating is never deleted in this loop.
                     Dim bewertung_LRT0 As New clsFFHLRTBewertung(Application, GUID_Bewertung)
 
-                    For Each rst0 As Data.DataRow In rst.Tables(0).Rows
+                    For Each rst0 As DataRow In rst.Tables(0).Rows
 
                         Dim bewertung_LRT1 As New clsFFHLRTBewertung(Application, NZ(rst0("GUID_Bewertung"), "").ToString)
 

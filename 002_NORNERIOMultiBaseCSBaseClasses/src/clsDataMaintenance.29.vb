@@ -34,12 +34,12 @@ Partial Public Class clsDataMaintenance
                 ' The user filter is wrapped in parentheses so an OR inside it cannot escape
                 ' the surrounding AND conditions.
                 lngFieldCount = _App.NetObjects.Access.DCount(DataBase.OLEDBConnection, "*", "tblDatenZusatz INNER JOIN tblDaten ON tblDatenzusatz.GUID_Daten=tblDaten.GUID_Daten",
-                                                              "tblDatenZusatz.Flag_DataValid=0 AND tblDaten.ID_AddIn=" & eAddIns.BirDat & " " &
+                                                              "tblDatenZusatz.Flag_DataValid=0 AND tblDaten.ID_AddIn=" & clsEnums.eAddInType.Birdbase & " " &
                                                               "AND (" & WhereClause_BirdBase & ") " &
                                                       "AND NOT tblDatenZusatz.GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)", DataBase.CommandTimeOut, DataBase.OLEDBTransaction, True)
             Else
                 lngFieldCount = _App.NetObjects.Access.DCount(DataBase.OLEDBConnection, "*", "tblDatenZusatz INNER JOIN tblDaten ON tblDatenzusatz.GUID_Daten=tblDaten.GUID_Daten",
-                                                              "tblDatenZusatz.Flag_DataValid=0 AND tblDaten.ID_AddIn=" & eAddIns.BirDat & " " &
+                                                              "tblDatenZusatz.Flag_DataValid=0 AND tblDaten.ID_AddIn=" & clsEnums.eAddInType.Birdbase & " " &
                                                               "AND NOT tblDatenZusatz.GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)", DataBase.CommandTimeOut, DataBase.OLEDBTransaction, True)
             End If
 
@@ -187,13 +187,13 @@ Partial Public Class clsDataMaintenance
                 strSql.Append("(" & Me.WhereClause_BatBase & ") AND ")
             End If
             strSql.Append("tblDaten.ID_FundTyp = " & eFundTyp.Wiederfund & " AND ")
-            strSql.Append("ID_AddIn = " & eAddIns.BatDat & " AND ")
+            strSql.Append("ID_AddIn = " & clsEnums.eAddInType.BatBase & " AND ")
             strSql.Append("Ringnummer IN (")
             strSql.Append("SELECT DISTINCT Ringnummer FROM tblDaten ")
             strSql.Append("INNER JOIN tblDatenzusatz ON tblDaten.GUID_Daten = tblDatenZusatz.GUID_Daten ")
             strSql.Append("WHERE (tblDatenZusatz.ID_Geschlecht IS NULL OR tblDatenZusatz.ID_Geschlecht = 0) AND ")
             strSql.Append("tblDaten.ID_FundTyp = " & eFundTyp.Beringung & " AND ")
-            strSql.Append("ID_AddIn=" & eAddIns.BatDat & ")")
+            strSql.Append("ID_AddIn=" & clsEnums.eAddInType.BatBase & ")")
 
             rstData = _App.NetObjects.Access.GetDataSet(DataBase.OLEDBConnection, strSql.ToString, lngCommandTimeOut, False, DataBase.OLEDBTransaction, True, 0)
             If rstData Is Nothing Then Exit Function
@@ -246,7 +246,7 @@ Partial Public Class clsDataMaintenance
                     ' Records with an active lock are never changed, the same rule used by
                     ' every count and update in this class.
                     strSql.Append("AND NOT tblDatenZusatz.GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0) ")
-                    strSql.Append("AND tblDaten.ID_AddIn=" & eAddIns.BatDat)
+                    strSql.Append("AND tblDaten.ID_AddIn=" & clsEnums.eAddInType.BatBase)
 
                     _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, strSql.ToString, DataBase.CommandTimeOut, DataBase.OLEDBTransaction, True)
                 Next
@@ -286,12 +286,12 @@ Partial Public Class clsDataMaintenance
 
             If Me.WhereClause_BatBase.Trim <> "" Then
                 lngFieldCount = _App.NetObjects.Access.DCount(DataBase.OLEDBConnection, "*", "tblDatenZusatz INNER JOIN tblDaten ON tblDatenzusatz.GUID_Daten=tblDaten.GUID_Daten",
-                                                              "tblDatenZusatz.Flag_DataValid=0 AND tblDaten.ID_AddIn=" & eAddIns.BatDat & " " &
+                                                              "tblDatenZusatz.Flag_DataValid=0 AND tblDaten.ID_AddIn=" & clsEnums.eAddInType.BatBase & " " &
                                                               "AND (" & Me.WhereClause_BatBase & ") " &
                                                       "AND NOT tblDatenZusatz.GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)", DataBase.CommandTimeOut, DataBase.OLEDBTransaction, True)
             Else
                 lngFieldCount = _App.NetObjects.Access.DCount(DataBase.OLEDBConnection, "*", "tblDatenZusatz INNER JOIN tblDaten ON tblDatenzusatz.GUID_Daten=tblDaten.GUID_Daten",
-                                                              "tblDatenZusatz.Flag_DataValid=0 AND tblDaten.ID_AddIn=" & eAddIns.BatDat & " " &
+                                                              "tblDatenZusatz.Flag_DataValid=0 AND tblDaten.ID_AddIn=" & clsEnums.eAddInType.BatBase & " " &
                                                               "AND NOT tblDatenZusatz.GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)", DataBase.CommandTimeOut, DataBase.OLEDBTransaction, True)
             End If
 

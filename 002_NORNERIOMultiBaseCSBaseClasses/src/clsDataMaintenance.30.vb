@@ -201,7 +201,7 @@ Partial Public Class clsDataMaintenance
             Call SetProgressData("Standard-Datenpflege wird durchgeführt... Bitte warten...", 0, lngMaxValue, 0)
             ' DoEvents lets the progress dialog paint before the long-running statements begin on
             ' this thread.
-            If Not Me.Progress Is Nothing Then Application.DoEvents()
+            If Not Me.Progress Is Nothing Then System.Windows.Forms.Application.DoEvents()
 
             'Datensatz für exportierte Beobachter und Ort erzeugen
             Me._LastDebugInfo = "DoWork_StandardSQL: AddExportRemoved"
@@ -483,11 +483,11 @@ Partial Public Class clsDataMaintenance
                 Select Case DataBase.DBMS
                     Case eDBMS.eSQLServer
                         Do
-                            intUntilLoopCount = _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE TOP (10000) tblDaten SET ID_FundTyp=" & eFundType.Fund_Beringung & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE (ID_FundTyp IS NULL OR ID_FundTyp=0) AND Flag_Beringung=1",
+                            intUntilLoopCount = _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE TOP (10000) tblDaten SET ID_FundTyp=" & clsEnums.eFundTyp.Beringung & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE (ID_FundTyp IS NULL OR ID_FundTyp=0) AND Flag_Beringung=1",
                                                              DataBase.CommandTimeOut, DataBase.OLEDBTransaction, False)
                         Loop Until intUntilLoopCount <= 0
                     Case Else
-                        _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE tblDaten SET ID_FundTyp=" & eFundType.Fund_Beringung & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE (ID_FundTyp IS NULL OR ID_FundTyp=0) AND Flag_Beringung=1",
+                        _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE tblDaten SET ID_FundTyp=" & clsEnums.eFundTyp.Beringung & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE (ID_FundTyp IS NULL OR ID_FundTyp=0) AND Flag_Beringung=1",
                                                              DataBase.CommandTimeOut, DataBase.OLEDBTransaction, False)
                 End Select
                 Call PerfomProgressStep()
@@ -503,11 +503,11 @@ Partial Public Class clsDataMaintenance
                 Select Case DataBase.DBMS
                     Case eDBMS.eSQLServer
                         Do
-                            intUntilLoopCount = _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE TOP (10000) tblDaten SET ID_FundTyp=" & eFundType.Fund_Ringablesung & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE (ID_FundTyp IS NULL OR ID_FundTyp=0) AND (Flag_Beringung=0 OR Flag_Beringung IS NULL) AND ID_AddIN IN (13,14)",
+                            intUntilLoopCount = _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE TOP (10000) tblDaten SET ID_FundTyp=" & clsEnums.eFundTyp.Wiederfund & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE (ID_FundTyp IS NULL OR ID_FundTyp=0) AND (Flag_Beringung=0 OR Flag_Beringung IS NULL) AND ID_AddIN IN (13,14)",
                                                              DataBase.CommandTimeOut, DataBase.OLEDBTransaction, False)
                         Loop Until intUntilLoopCount <= 0
                     Case Else
-                        _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE tblDaten SET ID_FundTyp=" & eFundType.Fund_Ringablesung & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE (ID_FundTyp IS NULL OR ID_FundTyp=0) AND (Flag_Beringung=0 OR Flag_Beringung IS NULL) AND ID_AddIN IN (13,14)",
+                        _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE tblDaten SET ID_FundTyp=" & clsEnums.eFundTyp.Wiederfund & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE (ID_FundTyp IS NULL OR ID_FundTyp=0) AND (Flag_Beringung=0 OR Flag_Beringung IS NULL) AND ID_AddIN IN (13,14)",
                                                              DataBase.CommandTimeOut, DataBase.OLEDBTransaction, False)
                 End Select
 
@@ -528,11 +528,11 @@ Partial Public Class clsDataMaintenance
                 Select Case DataBase.DBMS
                     Case eDBMS.eSQLServer
                         Do
-                            intUntilLoopCount = _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE TOP (10000) tblDaten SET ID_FundTyp=" & eFundType.Fund_Beringung & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE ID_Fundtyp=260 AND ID_AddIn IN (13,14)",
+                            intUntilLoopCount = _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE TOP (10000) tblDaten SET ID_FundTyp=" & clsEnums.eFundTyp.Beringung & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE ID_Fundtyp=260 AND ID_AddIn IN (13,14)",
                                                             DataBase.CommandTimeOut, DataBase.OLEDBTransaction, False)
                         Loop Until intUntilLoopCount <= 0
                     Case Else
-                        _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE tblDaten SET ID_FundTyp=" & eFundType.Fund_Beringung & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE ID_Fundtyp=260 AND ID_AddIn IN (13,14)",
+                        _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE tblDaten SET ID_FundTyp=" & clsEnums.eFundTyp.Beringung & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE ID_Fundtyp=260 AND ID_AddIn IN (13,14)",
                                                             DataBase.CommandTimeOut, DataBase.OLEDBTransaction, False)
                 End Select
                 Call PerfomProgressStep()
@@ -550,11 +550,11 @@ Partial Public Class clsDataMaintenance
                 Select Case DataBase.DBMS
                     Case eDBMS.eSQLServer
                         Do
-                            intUntilLoopCount = _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE TOP (10000) tblDaten SET ID_FundTyp=" & eFundType.Fund_Ringablesung & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE ID_Fundtyp=261 AND ID_AddIn IN (13,14)",
+                            intUntilLoopCount = _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE TOP (10000) tblDaten SET ID_FundTyp=" & clsEnums.eFundTyp.Wiederfund & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE ID_Fundtyp=261 AND ID_AddIn IN (13,14)",
                                                             DataBase.CommandTimeOut, DataBase.OLEDBTransaction, False)
                         Loop Until intUntilLoopCount <= 0
                     Case Else
-                        _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE tblDaten SET ID_FundTyp=" & eFundType.Fund_Ringablesung & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE ID_Fundtyp=261 AND ID_AddIn IN (13,14)",
+                        _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE tblDaten SET ID_FundTyp=" & clsEnums.eFundTyp.Wiederfund & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE ID_Fundtyp=261 AND ID_AddIn IN (13,14)",
                                                             DataBase.CommandTimeOut, DataBase.OLEDBTransaction, False)
                 End Select
                 Call PerfomProgressStep()
@@ -571,11 +571,11 @@ Partial Public Class clsDataMaintenance
                 Select Case DataBase.DBMS
                     Case eDBMS.eSQLServer
                         Do
-                            intUntilLoopCount = _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE TOP (10000) tblDaten SET ID_FundTyp=" & eFundType.Fund_Umberingung & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE ID_Fundtyp=262 AND ID_AddIn IN (13,14)",
+                            intUntilLoopCount = _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE TOP (10000) tblDaten SET ID_FundTyp=" & clsEnums.eFundTyp.Umberingung & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE ID_Fundtyp=262 AND ID_AddIn IN (13,14)",
                                                             DataBase.CommandTimeOut, DataBase.OLEDBTransaction, False)
                         Loop Until intUntilLoopCount <= 0
                     Case Else
-                        _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE tblDaten SET ID_FundTyp=" & eFundType.Fund_Umberingung & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE ID_Fundtyp=262 AND ID_AddIn IN (13,14)",
+                        _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE tblDaten SET ID_FundTyp=" & clsEnums.eFundTyp.Umberingung & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE ID_Fundtyp=262 AND ID_AddIn IN (13,14)",
                                                             DataBase.CommandTimeOut, DataBase.OLEDBTransaction, False)
                 End Select
                 Call PerfomProgressStep()
@@ -592,11 +592,11 @@ Partial Public Class clsDataMaintenance
                 Select Case DataBase.DBMS
                     Case eDBMS.eSQLServer
                         Do
-                            intUntilLoopCount = _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE TOP (10000) tblDaten SET ID_FundTyp=" & eFundType.Fund_Ringablesung & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE ID_Fundtyp=263 AND ID_AddIn IN (13,14)",
+                            intUntilLoopCount = _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE TOP (10000) tblDaten SET ID_FundTyp=" & clsEnums.eFundTyp.Wiederfund & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE ID_Fundtyp=263 AND ID_AddIn IN (13,14)",
                                                             DataBase.CommandTimeOut, DataBase.OLEDBTransaction, False)
                         Loop Until intUntilLoopCount <= 0
                     Case Else
-                        _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE tblDaten SET ID_FundTyp=" & eFundType.Fund_Ringablesung & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE ID_Fundtyp=263 AND ID_AddIn IN (13,14)",
+                        _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE tblDaten SET ID_FundTyp=" & clsEnums.eFundTyp.Wiederfund & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE ID_Fundtyp=263 AND ID_AddIn IN (13,14)",
                                                             DataBase.CommandTimeOut, DataBase.OLEDBTransaction, False)
                 End Select
                 Call PerfomProgressStep()
@@ -614,11 +614,11 @@ Partial Public Class clsDataMaintenance
                 Select Case DataBase.DBMS
                     Case eDBMS.eSQLServer
                         Do
-                            intUntilLoopCount = _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE TOP (10000) tblDaten SET ID_FundTyp=" & eFundType.Fund_Ringablesung & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE ID_Fundtyp=543 AND ID_AddIn IN (13,14)",
+                            intUntilLoopCount = _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE TOP (10000) tblDaten SET ID_FundTyp=" & clsEnums.eFundTyp.Wiederfund & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE ID_Fundtyp=543 AND ID_AddIn IN (13,14)",
                                                                 DataBase.CommandTimeOut, DataBase.OLEDBTransaction, False)
                         Loop Until intUntilLoopCount <= 0
                     Case Else
-                        _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE tblDaten SET ID_FundTyp=" & eFundType.Fund_Ringablesung & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE ID_Fundtyp=543 AND ID_AddIn IN (13,14)",
+                        _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE tblDaten SET ID_FundTyp=" & clsEnums.eFundTyp.Wiederfund & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE ID_Fundtyp=543 AND ID_AddIn IN (13,14)",
                                                                 DataBase.CommandTimeOut, DataBase.OLEDBTransaction, False)
                 End Select
                 Call PerfomProgressStep()
@@ -723,14 +723,14 @@ Partial Public Class clsDataMaintenance
                     Select Case DataBase.DBMS
                         Case eDBMS.eSQLServer
                             Do
-                                intUntilLoopCount = _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE TOP (5000) tblDaten SET Anzahl_Min=NULL,Anzahl_Max=NULL,Anzahl=NULL,ID_GenauigkeitAnzahl=0,ID_Nachweissicherheit=" & eNachweisSicherheit.NachweisAufKey & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE Anzahl='" & strValue.Replace("'", "''") & "'",
+                                intUntilLoopCount = _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE TOP (5000) tblDaten SET Anzahl_Min=NULL,Anzahl_Max=NULL,Anzahl=NULL,ID_GenauigkeitAnzahl=0,ID_Nachweissicherheit=" & clsEnums.eNachweissicherheit.C1 & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE Anzahl='" & strValue.Replace("'", "''") & "'",
                                                                 DataBase.CommandTimeOut, Me.DataBase.OLEDBTransaction, False)
                             Loop Until intUntilLoopCount <= 0
                         Case eDBMS.eOracle, eDBMS.ePostGreSQL
-                            _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE tblDaten SET Anzahl_Min=NULL,Anzahl_Max=NULL,Anzahl=NULL,ID_GenauigkeitAnzahl=0,ID_Nachweissicherheit=" & eNachweisSicherheit.NachweisAufKey & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE UPPER(Anzahl)=UPPER('" & strValue.Replace("'", "''") & "')",
+                            _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE tblDaten SET Anzahl_Min=NULL,Anzahl_Max=NULL,Anzahl=NULL,ID_GenauigkeitAnzahl=0,ID_Nachweissicherheit=" & clsEnums.eNachweissicherheit.C1 & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE UPPER(Anzahl)=UPPER('" & strValue.Replace("'", "''") & "')",
                                                                 DataBase.CommandTimeOut, Me.DataBase.OLEDBTransaction, False)
                         Case Else
-                            _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE tblDaten SET Anzahl_Min=NULL,Anzahl_Max=NULL,Anzahl=NULL,ID_GenauigkeitAnzahl=0,ID_Nachweissicherheit=" & eNachweisSicherheit.NachweisAufKey & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE Anzahl='" & strValue.Replace("'", "''") & "'",
+                            _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE tblDaten SET Anzahl_Min=NULL,Anzahl_Max=NULL,Anzahl=NULL,ID_GenauigkeitAnzahl=0,ID_Nachweissicherheit=" & clsEnums.eNachweissicherheit.C1 & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE Anzahl='" & strValue.Replace("'", "''") & "'",
                                                                DataBase.CommandTimeOut, Me.DataBase.OLEDBTransaction, False)
                     End Select
                 ElseIf strValue.ToLower.Contains("c2") Then
@@ -738,14 +738,14 @@ Partial Public Class clsDataMaintenance
                     Select Case DataBase.DBMS
                         Case eDBMS.eSQLServer
                             Do
-                                intUntilLoopCount = _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE TOP (5000) tblDaten SET Anzahl_Min=NULL,Anzahl_Max=NULL,Anzahl=NULL,ID_GenauigkeitAnzahl=0,ID_Nachweissicherheit=" & eNachweisSicherheit.NachweisNummerAngepasst & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE Anzahl='" & strValue.Replace("'", "''") & "'",
+                                intUntilLoopCount = _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE TOP (5000) tblDaten SET Anzahl_Min=NULL,Anzahl_Max=NULL,Anzahl=NULL,ID_GenauigkeitAnzahl=0,ID_Nachweissicherheit=" & clsEnums.eNachweissicherheit.C2 & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE Anzahl='" & strValue.Replace("'", "''") & "'",
                                                                 DataBase.CommandTimeOut, Me.DataBase.OLEDBTransaction, False)
                             Loop Until intUntilLoopCount <= 0
                         Case eDBMS.eOracle, eDBMS.ePostGreSQL
-                            _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE tblDaten SET Anzahl_Min=NULL,Anzahl_Max=NULL,Anzahl=NULL,ID_GenauigkeitAnzahl=0,ID_Nachweissicherheit=" & eNachweisSicherheit.NachweisNummerAngepasst & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE UPPER(Anzahl)=UPPER('" & strValue.Replace("'", "''") & "')",
+                            _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE tblDaten SET Anzahl_Min=NULL,Anzahl_Max=NULL,Anzahl=NULL,ID_GenauigkeitAnzahl=0,ID_Nachweissicherheit=" & clsEnums.eNachweissicherheit.C2 & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE UPPER(Anzahl)=UPPER('" & strValue.Replace("'", "''") & "')",
                                                                 DataBase.CommandTimeOut, Me.DataBase.OLEDBTransaction, False)
                         Case Else
-                            _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE tblDaten SET Anzahl_Min=NULL,Anzahl_Max=NULL,Anzahl=NULL,ID_GenauigkeitAnzahl=0,ID_Nachweissicherheit=" & eNachweisSicherheit.NachweisNummerAngepasst & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE Anzahl='" & strValue.Replace("'", "''") & "'",
+                            _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE tblDaten SET Anzahl_Min=NULL,Anzahl_Max=NULL,Anzahl=NULL,ID_GenauigkeitAnzahl=0,ID_Nachweissicherheit=" & clsEnums.eNachweissicherheit.C2 & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE Anzahl='" & strValue.Replace("'", "''") & "'",
                                                                 DataBase.CommandTimeOut, Me.DataBase.OLEDBTransaction, False)
                     End Select
                 ElseIf strValue.ToLower.Contains("c3") Then
@@ -753,14 +753,14 @@ Partial Public Class clsDataMaintenance
                     Select Case DataBase.DBMS
                         Case eDBMS.eSQLServer
                             Do
-                                intUntilLoopCount = _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE TOP (5000) tblDaten SET Anzahl_Min=NULL,Anzahl_Max=NULL,Anzahl=NULL,ID_GenauigkeitAnzahl=0,ID_Nachweissicherheit=" & eNachweisSicherheit.NachweisKeineAngabe & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE Anzahl='" & strValue.Replace("'", "''") & "'",
+                                intUntilLoopCount = _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE TOP (5000) tblDaten SET Anzahl_Min=NULL,Anzahl_Max=NULL,Anzahl=NULL,ID_GenauigkeitAnzahl=0,ID_Nachweissicherheit=" & clsEnums.eNachweissicherheit.C3 & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE Anzahl='" & strValue.Replace("'", "''") & "'",
                                                                 DataBase.CommandTimeOut, Me.DataBase.OLEDBTransaction, False)
                             Loop Until intUntilLoopCount <= 0
                         Case eDBMS.eOracle, eDBMS.ePostGreSQL
-                            _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE tblDaten SET Anzahl_Min=NULL,Anzahl_Max=NULL,Anzahl=NULL,ID_GenauigkeitAnzahl=0,ID_Nachweissicherheit=" & eNachweisSicherheit.NachweisKeineAngabe & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE UPPER(Anzahl)=UPPER('" & strValue.Replace("'", "''") & "')",
+                            _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE tblDaten SET Anzahl_Min=NULL,Anzahl_Max=NULL,Anzahl=NULL,ID_GenauigkeitAnzahl=0,ID_Nachweissicherheit=" & clsEnums.eNachweissicherheit.C3 & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE UPPER(Anzahl)=UPPER('" & strValue.Replace("'", "''") & "')",
                                                                 DataBase.CommandTimeOut, Me.DataBase.OLEDBTransaction, False)
                         Case Else
-                            _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE tblDaten SET Anzahl_Min=NULL,Anzahl_Max=NULL,Anzahl=NULL,ID_GenauigkeitAnzahl=0,ID_Nachweissicherheit=" & eNachweisSicherheit.NachweisKeineAngabe & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE Anzahl='" & strValue.Replace("'", "''") & "'",
+                            _App.NetObjects.Access.Execute(DataBase.OLEDBConnection, "UPDATE tblDaten SET Anzahl_Min=NULL,Anzahl_Max=NULL,Anzahl=NULL,ID_GenauigkeitAnzahl=0,ID_Nachweissicherheit=" & clsEnums.eNachweissicherheit.C3 & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, DataBase.OLEDBConnection) & " WHERE Anzahl='" & strValue.Replace("'", "''") & "'",
                                                                 DataBase.CommandTimeOut, Me.DataBase.OLEDBTransaction, False)
                     End Select
                 Else

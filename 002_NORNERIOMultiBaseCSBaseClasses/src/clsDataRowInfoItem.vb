@@ -1,7 +1,7 @@
 Imports NORNERIO.MultiBaseCS.Tables
 
 Public Class clsDataRowInfoItem
-    Public Property Table As clsTables.eTables = clsTables.eTables.NONE
+    Public Property Table As clsTables.eTables = Nothing
 
     ''' <summary>
     ''' Wert der Key-Spalte der Tabelle

@@ -564,7 +564,7 @@ Partial Public Class clsDatenTransfer
                                         dtrBeob("Gruppe_wiss") = clsGlobalFunctions.NZ(dtrBeob("Gruppe_wiss_NichtKart"), "")
                                     End If
 
-                                ElseIf Me.Application.NetObjects.Functions(clsGlobalFunctions.NZ(dtrBeob("ID_Art"), 0)) Then
+                                ElseIf Me.Application.NetObjects.Functions.IsDummyArt(clsGlobalFunctions.NZ(dtrBeob("ID_Art"), 0)) Then
 
                                     If AttributFields.Contains(clsEnums.eDataTransferField.Art_Deutsch) Then dtrBeob("Art_Deutsch") = "Nicht eingepflegte Art: " & clsGlobalFunctions.NZ(dtrBeob("Art_Dummy"), "")
                                     If AttributFields.Contains(clsEnums.eDataTransferField.Art_Wissenschaftlich) Then dtrBeob("Art_Wissenschaftlich") = "Nicht eingepflegte Art: " & clsGlobalFunctions.NZ(dtrBeob("Art_Dummy"), "")

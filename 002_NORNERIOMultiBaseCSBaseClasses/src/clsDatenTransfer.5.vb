@@ -59,13 +59,13 @@ Partial Public Class clsDatenTransfer
             ' Argument order, as named at the attribute call below: data type, DBMS, SQL type,
             ' text length, Unicode flag, number length, precision. So ID_Daten has 18 digits and 0
             ' decimals, X and Y have 18 with 8 decimals, and GUID_Daten is text of 255.
-            SQL.Append("ID_Daten " & Application.NetObjects.Access.GetSQLDataType(Enums.eBasisDataTypes.[Integer], oDBMS, "", 255, False, 18, 0) & ", ")
-            SQL.Append("GUID_Daten " & Application.NetObjects.Access.GetSQLDataType(Enums.eBasisDataTypes.Text, oDBMS, "", 255, False, 18, 8) & ", ")
-            SQL.Append("X " & Application.NetObjects.Access.GetSQLDataType(Enums.eBasisDataTypes.Double, oDBMS, "", 255, False, 18, 8) & ", ")
-            SQL.Append("Y " & Application.NetObjects.Access.GetSQLDataType(Enums.eBasisDataTypes.Double, oDBMS, "", 255, False, 18, 8) & ", ")
-            SQL.Append("sFeature " & Application.NetObjects.Access.GetSQLDataType(Enums.eBasisDataTypes.TextMemo, oDBMS, "", 255, False, 18, 8) & ", ")
-            SQL.Append("EPSG " & Application.NetObjects.Access.GetSQLDataType(Enums.eBasisDataTypes.[Integer], oDBMS, "", 255, False, 5, 0) & ", ")
-            SQL.Append("Date_Changed " & Application.NetObjects.Access.GetSQLDataType(Enums.eBasisDataTypes.DateAndTime, oDBMS, "", 255, False, 18, 8))
+            SQL.Append("ID_Daten " & Application.NetObjects.Access.GetSQLDataType(Enums.eBasisDataTypes.System_Integer, oDBMS, "", 255, False, 18, 0) & ", ")
+            SQL.Append("GUID_Daten " & Application.NetObjects.Access.GetSQLDataType(Enums.eBasisDataTypes.System_String, oDBMS, "", 255, False, 18, 8) & ", ")
+            SQL.Append("X " & Application.NetObjects.Access.GetSQLDataType(Enums.eBasisDataTypes.System_Double, oDBMS, "", 255, False, 18, 8) & ", ")
+            SQL.Append("Y " & Application.NetObjects.Access.GetSQLDataType(Enums.eBasisDataTypes.System_Double, oDBMS, "", 255, False, 18, 8) & ", ")
+            SQL.Append("sFeature " & Application.NetObjects.Access.GetSQLDataType(Enums.eBasisDataTypes.System_String, oDBMS, "", 255, False, 18, 8) & ", ")
+            SQL.Append("EPSG " & Application.NetObjects.Access.GetSQLDataType(Enums.eBasisDataTypes.System_Integer, oDBMS, "", 255, False, 5, 0) & ", ")
+            SQL.Append("Date_Changed " & Application.NetObjects.Access.GetSQLDataType(Enums.eBasisDataTypes.System_Datatime, oDBMS, "", 255, False, 18, 8))
             Select Case oDBMS
                 Case Enums.eDBMS.eSQLServer
                     SQL.Append(" PRIMARY KEY (GUID_Daten))")
@@ -133,7 +133,7 @@ Partial Public Class clsDatenTransfer
             SQL.Append("ALTER TABLE ")
             SQL.Append(sTablename & " ")
             SQL.Append("ADD GUID_Daten ")
-            SQL.Append(Application.NetObjects.Access.GetSQLDataType(Enums.eBasisDataTypes.Text, oDBMS, "", 255, False, 18, 8) & " ")
+            SQL.Append(Application.NetObjects.Access.GetSQLDataType(Enums.eBasisDataTypes.System_String, oDBMS, "", 255, False, 18, 8) & " ")
             Application.NetObjects.Access.Execute(Connection, SQL.ToString, CommandTimeOut, Nothing, True)
 
             ' Every missing column follows the same order: log, add, recheck, then index. The
@@ -167,7 +167,7 @@ Partial Public Class clsDatenTransfer
             SQL.Append("ALTER TABLE ")
             SQL.Append(sTablename & " ")
             SQL.Append("ADD ID_Daten ")
-            SQL.Append(Application.NetObjects.Access.GetSQLDataType(Enums.eBasisDataTypes.[Integer], oDBMS, "", 255, False, 18, 8) & " ")
+            SQL.Append(Application.NetObjects.Access.GetSQLDataType(Enums.eBasisDataTypes.System_Integer, oDBMS, "", 255, False, 18, 8) & " ")
             Application.NetObjects.Access.Execute(Connection, SQL.ToString, CommandTimeOut, Nothing, True)
 
             If Not Application.NetObjects.Access.ExistField(Me.Connection,
@@ -196,7 +196,7 @@ Partial Public Class clsDatenTransfer
             SQL.Append("ALTER TABLE ")
             SQL.Append(sTablename & " ")
             SQL.Append("ADD X ")
-            SQL.Append(Application.NetObjects.Access.GetSQLDataType(Enums.eBasisDataTypes.Double, oDBMS, "", 255, False, 18, 8) & " ")
+            SQL.Append(Application.NetObjects.Access.GetSQLDataType(Enums.eBasisDataTypes.System_Double, oDBMS, "", 255, False, 18, 8) & " ")
             Application.NetObjects.Access.Execute(Connection, SQL.ToString, CommandTimeOut, Nothing, True)
 
             If Not Application.NetObjects.Access.ExistField(Me.Connection,
@@ -225,7 +225,7 @@ Partial Public Class clsDatenTransfer
             SQL.Append("ALTER TABLE ")
             SQL.Append(sTablename & " ")
             SQL.Append("ADD Y ")
-            SQL.Append(Application.NetObjects.Access.GetSQLDataType(Enums.eBasisDataTypes.Double, oDBMS, "", 255, False, 18, 8) & " ")
+            SQL.Append(Application.NetObjects.Access.GetSQLDataType(Enums.eBasisDataTypes.System_Double, oDBMS, "", 255, False, 18, 8) & " ")
             Application.NetObjects.Access.Execute(Connection, SQL.ToString, CommandTimeOut, Nothing, True)
 
             If Not Application.NetObjects.Access.ExistField(Me.Connection,
@@ -254,7 +254,7 @@ Partial Public Class clsDatenTransfer
             SQL.Append("ALTER TABLE ")
             SQL.Append(sTablename & " ")
             SQL.Append("ADD sFeature ")
-            SQL.Append(Application.NetObjects.Access.GetSQLDataType(Enums.eBasisDataTypes.TextMemo, oDBMS, "", 255, False, 18, 8) & " ")
+            SQL.Append(Application.NetObjects.Access.GetSQLDataType(Enums.eBasisDataTypes.System_String, oDBMS, "", 255, False, 18, 8) & " ")
             Application.NetObjects.Access.Execute(Connection, SQL.ToString, CommandTimeOut, Nothing, True)
 
             If Not Application.NetObjects.Access.ExistField(Me.Connection,
@@ -284,7 +284,7 @@ Partial Public Class clsDatenTransfer
             SQL.Append("ALTER TABLE ")
             SQL.Append(sTablename & " ")
             SQL.Append("ADD EPSG ")
-            SQL.Append(Application.NetObjects.Access.GetSQLDataType(Enums.eBasisDataTypes.[Integer], oDBMS, "", 255, False, 18, 8) & " ")
+            SQL.Append(Application.NetObjects.Access.GetSQLDataType(Enums.eBasisDataTypes.System_Integer, oDBMS, "", 255, False, 18, 8) & " ")
             Application.NetObjects.Access.Execute(Connection, SQL.ToString, CommandTimeOut, Nothing, True)
 
             If Not Application.NetObjects.Access.ExistField(Me.Connection,
@@ -308,7 +308,7 @@ Partial Public Class clsDatenTransfer
             SQL.Append("ALTER TABLE ")
             SQL.Append(sTablename & " ")
             SQL.Append("ADD Date_Changed ")
-            SQL.Append(Application.NetObjects.Access.GetSQLDataType(Enums.eBasisDataTypes.DateAndTime, oDBMS, "", 255, False, 18, 8) & " ")
+            SQL.Append(Application.NetObjects.Access.GetSQLDataType(Enums.eBasisDataTypes.System_Datatime, oDBMS, "", 255, False, 18, 8) & " ")
             Application.NetObjects.Access.Execute(Connection, SQL.ToString, CommandTimeOut, Nothing, True)
 
             If Not Application.NetObjects.Access.ExistField(Me.Connection,

@@ -36,7 +36,7 @@ Partial Public Class clsDatenTransfer
             .FieldName = clsEnums.GetEnumDescription(Item)
             ' Every field starts as a 255-character non-Unicode text column with number size 18/8;
             ' the Selects below only override these.
-            .DataType = NORNERIO.Standard.BaseClasses.Enums.eBasisDataTypes.Text
+            .DataType = NORNERIO.Standard.BaseClasses.Enums.eBasisDataTypes.System_String
             .TextField_Length = 255
             .TextField_UseUniCodeText = False
             .NumberField_Length = 18
@@ -169,116 +169,116 @@ Partial Public Class clsDatenTransfer
             ' have a fixed name and still stay Text, or the reverse. Unlisted fields stay Text.
             Select Case Item
                 Case clsEnums.eDataTransferField.ID_Art
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.IDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_Integer
                 Case clsEnums.eDataTransferField.ID_Art_Negativnachweis
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.IDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_Integer
                 Case clsEnums.eDataTransferField.ID_Gruppe
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.IDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_Integer
                 Case clsEnums.eDataTransferField.ID_Art_NichtKartiert
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.IDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_Integer
                 Case clsEnums.eDataTransferField.ID_Kategorie
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.IDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_Integer
                 Case clsEnums.eDataTransferField.ID_Toleranz
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.IDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_Integer
                 Case clsEnums.eDataTransferField.ID_Verhalten
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.IDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_Integer
                 Case clsEnums.eDataTransferField.ID_Reproduktion
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.IDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_Integer
                 Case clsEnums.eDataTransferField.ID_Nachweistyp
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.IDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_Integer
                 Case clsEnums.eDataTransferField.ID_Qualitaet
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.IDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_Integer
                 Case clsEnums.eDataTransferField.ID_Besatz
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.IDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_Integer
                 Case clsEnums.eDataTransferField.ID_Revierstatus
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.IDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_Integer
                 Case clsEnums.eDataTransferField.ID_Quartiertyp
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.IDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_Integer
                 Case clsEnums.eDataTransferField.ID_Herausgabegenauigkeit
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.IDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_Integer
                 Case clsEnums.eDataTransferField.ID_Verwendung
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.IDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_Integer
                 Case clsEnums.eDataTransferField.ID_Alter
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.IDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_Integer
                 Case clsEnums.eDataTransferField.ID_GenauigkeitDatum
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.IDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_Integer
                 Case clsEnums.eDataTransferField.ID_Nachweissicherheit
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.IDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_Integer
                 Case clsEnums.eDataTransferField.ID_GenauigkeitAnzahl
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.IDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_Integer
                 Case clsEnums.eDataTransferField.ID_Geschlecht
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.IDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_Integer
 
                 Case clsEnums.eDataTransferField.GUID_Beobachter
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.GUIDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_GUID
                 Case clsEnums.eDataTransferField.GUID_Bestimmer
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.GUIDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_GUID
                 Case clsEnums.eDataTransferField.GUID_Sammlung
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.GUIDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_GUID
                 Case clsEnums.eDataTransferField.GUID_Herkunft
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.GUIDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_GUID
                 Case clsEnums.eDataTransferField.GUID_Atlas
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.GUIDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_GUID
                 Case clsEnums.eDataTransferField.GUID_Datenbankherkunft
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.GUIDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_GUID
                 Case clsEnums.eDataTransferField.GUID_GeprueftVon
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.GUIDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_GUID
 
                 ' Only Datum and Datum_GeprueftAm are full dates; month and year are separate
                 ' fields typed IDReference.
                 Case clsEnums.eDataTransferField.Datum
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.Datum
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_Date
                 Case clsEnums.eDataTransferField.Datum_GeprueftAm
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.Datum
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_Date
                 Case clsEnums.eDataTransferField.Monat
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.IDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_Integer
                 Case clsEnums.eDataTransferField.Jahr
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.IDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_Integer
 
                 ' Map sheet numbers, height and all count fields share the IDReference type here
                 ' rather than a type of their own.
                 Case clsEnums.eDataTransferField.MTB
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.IDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_Integer
                 Case clsEnums.eDataTransferField.MTBQ
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.IDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_Integer
                 Case clsEnums.eDataTransferField.Hoehe
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.IDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_Integer
                 Case clsEnums.eDataTransferField.AnzahlMaennl
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.IDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_Integer
                 Case clsEnums.eDataTransferField.AnzahlWeibl
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.IDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_Integer
                 Case clsEnums.eDataTransferField.AnzahlBluehend
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.IDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_Integer
                 Case clsEnums.eDataTransferField.AnzahlNichtBluehend
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.IDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_Integer
                 Case clsEnums.eDataTransferField.Anzahl_Min
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.IDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_Integer
                 Case clsEnums.eDataTransferField.Anzahl_Max
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.IDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_Integer
                 ' The two Flag_ fields are the only Logical ones.
                 Case clsEnums.eDataTransferField.Flag_Basisort
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.Logical
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_Boolean
 
                 Case clsEnums.eDataTransferField.ID_Kastentyp
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.IDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_Integer
                 Case clsEnums.eDataTransferField.ID_Landschaftstyp
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.IDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_Integer
                 Case clsEnums.eDataTransferField.ID_Gewaessertyp
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.IDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_Integer
                 Case clsEnums.eDataTransferField.Flag_Schutzwuerdigkeit
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.Logical
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_Boolean
                 Case clsEnums.eDataTransferField.Kastennummer
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.IDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_Integer
                 Case clsEnums.eDataTransferField.ID_Naturraum
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.IDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_Integer
                 Case clsEnums.eDataTransferField.ID_Einzugsgebiet
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.IDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_Integer
                 Case clsEnums.eDataTransferField.GUID_Paechter
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.GUIDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_GUID
                 Case clsEnums.eDataTransferField.GUID_Eigentuemer
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.GUIDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_GUID
                 Case clsEnums.eDataTransferField.GUID_Bearbeiter
-                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.GUIDReference
+                    .DataType = Standard.BaseClasses.Enums.eBasisDataTypes.System_GUID
 
                 Case Else
             End Select

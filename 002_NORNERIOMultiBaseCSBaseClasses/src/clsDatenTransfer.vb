@@ -67,7 +67,7 @@ Partial Public Class clsDatenTransfer
 
     Property AttributFieldsCaption As New Dictionary(Of clsEnums.eDataTransferField, String)
   
-    Property EPSG As eKnownEPSGSystems = eKnownEPSGSystems.WGS84EPSG4326
+    Property EPSG As eKnownEPSGSystems = eKnownEPSGSystems.Geogr_Koordinaten_WGS_84
 
 
 #End Region

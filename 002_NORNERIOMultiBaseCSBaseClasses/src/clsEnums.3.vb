@@ -73,6 +73,27 @@ Partial Public Class clsEnums
         Fischotter = 25
         <Description("Fischkataster (Beifänge)")>
         Fischkataster_Beifaenge = 26
+        Riss = 27
+        RissTat = 28
+        Besenderung = 29
+        Fotofallen = 30
+        Gencheck = 31
+        Losungsbeobachtung = 32
+        Sichtbeobachtung = 33
+        Spur = 34
+        Stuetzpunkte = 35
+        Tierkadaver = 36
+        Tierkot = 37
+        Foto = 38
+        Losung = 39
+        MolSample = 40
+        MorphoMaterial = 41
+        Sicht = 42
+        Telemetrie = 43
+        Totfund = 44
+        Verbreitung = 45
+        Vorkommen = 46
+        Vorkommen_CH = 47
     End Enum
 
     ''' <summary>
@@ -101,6 +122,7 @@ Partial Public Class clsEnums
         Neuberingung = 530
         LetzteNachverschiebungParallel = 531
         toFixLaterringnummer = 532
+        Hilfsnummer = 533 : Alt_Hilfsnummer = 534 : PrivatNNummer = 535
     End Enum
 
     ''' <summary>
@@ -184,6 +206,7 @@ Partial Public Class clsEnums
     Public Enum eAppEdition
         NoSpecificEdition = 0
         BirdBase = 1
+        PreventionEdition = 2
     End Enum
 
     ''' <summary>
@@ -194,6 +217,8 @@ Partial Public Class clsEnums
         Home = 200
         Professional = 300
         Server = 400
+        WetNet = 500
+        BirdData = 600
     End Enum
 
     ''' <summary>
@@ -293,6 +318,7 @@ Partial Public Class clsEnums
     Public Enum eBatBaseModusCSVAusgabe
         Datenausgabe = 1
         WiederfundHistorie = 2
+        Winterquartiere = 3
     End Enum
 
     ''' <summary>
@@ -302,6 +328,10 @@ Partial Public Class clsEnums
         Sommer_und_Winter = 0
         Sommer = 1
         Winter = 2
+        Jahr = 3
+        WiederfundDeadline = 4
+        WiederfundZukünftig = 5
+        Halbjahre = 6
     End Enum
 
     ''' <summary>
@@ -311,12 +341,17 @@ Partial Public Class clsEnums
         Alle = 0
         Gleicher_Zeitraum = 1
         Anderer_Zeitraum = 2
+        Datum = 3
+        None = 4
+        Winter = 5
+        Sommer = 6
     End Enum
 
     Public Enum eBatBaseZeitraumModusWinterquartier
         Starre_Daten = 1
         Artensteckbrief = 2
         Benutzerdefinierte_Daten = 3
+        Winter = 4
     End Enum
 
     ''' <summary>
@@ -374,6 +409,7 @@ Partial Public Class clsEnums
         Kontinental = 2
         Alpin = 3
         Nicht_Erkannt = 0
+        Alle = 4
     End Enum
 
     Public Enum eBirdBaseUpdateReferencePlaceUpdateMode
@@ -454,6 +490,7 @@ Partial Public Class clsEnums
         Compare_ArtMissing = 12
         <Description("Beobachter in Vergleichsdatenbank bereits vorhanden")>
         Compare_BeobachterExists = 13
+        Fehler = 14
     End Enum
 
     Public Enum eClearRegistry
@@ -471,6 +508,7 @@ Partial Public Class clsEnums
         Liste_ResetAll = 6
         <Description("Assistent: Shape-Export")>
         Assistents_frmAssiShapeExport = 7
+        Suchfilter = 8 : ShapdateiErzeugen = 9 : AlleEinstellungen = 10 : nurFormPositionen = 11 : nurNutzereinstellungen = 12 : nurFilterung = 13 : SpaltenEinstellungen = 14
     End Enum
 
     Public Enum eCloudWorkModus
@@ -495,6 +533,10 @@ Partial Public Class clsEnums
         Keine = 1
         Fest = 2
         Basisort = 3
+        Zuordnen = 4
+        Erstellen = 5
+        KeinePruefung = 6
+        Point = 7
     End Enum
 
     ''' <summary>
@@ -515,6 +557,7 @@ Partial Public Class clsEnums
         CC_BY_NC_SA = 5
         <Description("CC-BY-NC-ND: Namensnennung, nicht kommerziell, keine Bearbeitung")>
         CC_BY_NC_ND = 6
+        None = 7
     End Enum
 
     ''' <summary>

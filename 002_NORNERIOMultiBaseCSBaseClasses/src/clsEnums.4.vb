@@ -279,6 +279,7 @@ Partial Public Class clsEnums
         eBoolean = 2
         eDatum = 6
         eAuswahlliste = 8
+        Text = 9
     End Enum
 
     Enum eDatabase
@@ -391,6 +392,9 @@ Partial Public Class clsEnums
         GML = 2
         GPX = 3
         XML = 4
+        Wirbeltiere = 5
+        Beobachtungen = 6
+        GeoSparrow_Population = 7
     End Enum
 
     ''' <summary>
@@ -412,6 +416,8 @@ Partial Public Class clsEnums
         <Description("Microsoft Excel-Datei (Wiederfunde mit Beringungsdaten)")> Beobachtungen_Excel_Wiederfunde_mit_Beringungsdaten = 12
         <Description("Microsoft Excel-Datei (Beobachtungen mit Bundesland-/Landesangabe)")> Beobachtungen_Excel_mit_Bundesland = 13
         <Description("Microsoft Excel-Datei (Beobachtungen mit Familienangaben)")> Beobachtungen_Excel_mit_Familienangaben = 14
+        BirdBase = 15
+        beides = 16
     End Enum
 
     ''' <summary>

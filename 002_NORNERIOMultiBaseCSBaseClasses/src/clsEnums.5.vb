@@ -79,6 +79,7 @@ Partial Public Class clsEnums
         Wiederfund = 542
         Umberingung = 541
         Unbekannt = 0
+        Fund_Ablesung = 543
     End Enum
 
     ''' <summary>
@@ -473,6 +474,7 @@ Partial Public Class clsEnums
         <System.ComponentModel.Description("Zustand der Population")> ZustandDerPopulation = 1
         <System.ComponentModel.Description("Habitatqualität")> Habitatqualitaet = 2
         <System.ComponentModel.Description("Beeinträchtigungen")> Beeintraechtigungen = 3
+        kein = 0
     End Enum
 
     ''' <summary>
@@ -534,6 +536,7 @@ Partial Public Class clsEnums
     Enum eImport_WinArt_Modus
         Standard = 1
         SchleswigHolstein = 2
+        Datensätze = 3
     End Enum
 
     ''' <summary>
@@ -742,6 +745,7 @@ Partial Public Class clsEnums
         XML_Export_Errors = 8
         Sankey_Bewertungen = 9
         ABC_Auswertung = 10
+        Bewertungsverlauf = 11
     End Enum
 
     Enum eFFHLRTAnalysisTool
@@ -826,16 +830,22 @@ Partial Public Class clsEnums
         GeographicItemGroup_Physical = 1670
         GeographicItemGroup_Weg = 1671
         GeographicItemGroup_Schutzgebiete = 1672
+        NameThematischeKarte1 = 1673
+        NameThematischeKarte2 = 1674
+        NameThematischeKarte3 = 1675
+        OrtOD = 1676
     End Enum
 
     Enum eFFHExportType
         Arten = 1
         LRT = 2
+        alle = 3
     End Enum
 
     Enum eFFHExportPDFType
         Erfassungsbogen = 1
         Zusammenfassung = 2
+        BeobachterUndArt = 3
     End Enum
 
     ''' <summary>
@@ -843,6 +853,8 @@ Partial Public Class clsEnums
     ''' </summary>
     Enum eInterfaceTableType
         KorrekturElemente = 1
+        Beringer = 2
+        File_CSV = 3
     End Enum
 
     ''' <summary>

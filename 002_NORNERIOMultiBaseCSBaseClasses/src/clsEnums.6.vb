@@ -341,6 +341,13 @@ Partial Public Class clsEnums
     <Description("Pflanzen")> Pflanzen = 6
     <Description("Pilze")> Pilze = 7
 
+        Unbekannt = 8
+        NotKartiert = 9
+        Planzensoziologie = 10
+        Biologie = 11
+        MyWork = 12
+        Keine = 13
+        Sonstiges = 14
   End Enum
 
 #Region "Bewertung nach Natura2000"

@@ -1792,6 +1792,37 @@ Partial Public Class clsEnums
         ''' </summary>
         cMenu_Bundesland_Berlin
 
+        cRibbon_Group_Config = 27001
+        cRibbon_Group_ImExport
+        cMenu_SelectDataBase
+        cMenu_SelectDataBaseConnection
+        cMenu_CheckDataBase
+        cMenu_ProxySettings
+        cMenu_ExportLizenzdaten
+        cMenu_ImportLizenzdatenWeb
+        cMenu_ImportLizenzdatenFile
+        cMenu_RefreshLizenz
+        cMenu_Help
+        AnsichtBatBase = 29001
+        NeuDatensatz = 29002
+        Speichern = 29003
+        EDV_Getrennt = 29004
+        GebietHeruntladen = 29005
+        StammdatenTools = 29006
+        BatBase_Ring_MnuAktion = 29007
+        BatBase_Refound_MnuAktion = 29008
+        BatBase_BelegShowhide = 29009
+        cmd_Page_Eingabe_NewGroup = 29010
+        cmd_Page_Eingabe_NewLand = 29011
+        cmd_Page_Gruppenansicht_Link_Neue_Gruppe = 29012
+        cmd_Page_Recherche_Link_Report = 29013
+        Gruppenansicht_Amphibien = 29014
+        Gruppenansicht_Fische = 29015
+        Gruppenansicht_Saugetiere = 29016
+        Gruppenansicht_Vogel = 29017
+        Gruppenansicht_Wirbellose = 29018
+        Gruppenansicht_Pflanzen = 29019
+        Gruppenansicht_Pilze = 29020
     End Enum
 
 

@@ -264,6 +264,8 @@ Partial Public Class clsEnums
     <Description("Gemeinde")> Gemeinde = 6
     <Description("Gemarkung")> Gemarkung = 7
     <Description("EURING-Region")> EuringRegion = 8
+        Region = 9
+        EURing_SF = 10
   End Enum
   Public Enum eRelation
     Gleich = 1
@@ -325,6 +327,8 @@ Partial Public Class clsEnums
     English = 3
     German = 4
     KeineAuswahl = 0
+        Original = 5
+        GIS = 6
   End Enum
 
   ''' <summary>
@@ -346,6 +350,7 @@ Partial Public Class clsEnums
     <Description("BfN_Code (zusätzlich)")> BFN_Code_Additional = 12
     <Description("Biofliege: WRRL_DV_NR")> Biofliege_WRRL_DV_NR = 13
     Undefiniert = 0
+        GermanSL = 14
   End Enum
 
   ''' <summary>
@@ -386,6 +391,13 @@ Partial Public Class clsEnums
     <Description("Raster (MTB, ungenau)")> Raster_TK25_Quadrant_ungenau = 7
     <Description("Raster (MTB)")> Raster_MTB = 8
     <Description("ungenau")> ungenau = 9
+        Arten_Raster_50 = 10
+        Heimisch = 11
+        ToleranzNiedrig = 12
+        ohneUnterpunkte = 13
+        Gefunden = 14
+        Metergenau = 15
+        Genau = 16
   End Enum
   ''' <summary>
   ''' Member names and values mirror eToleranz, but the labels differ, so a value cast between the
@@ -480,6 +492,8 @@ Partial Public Class clsEnums
     ReduzierteInformationen = 2
     KeineHerausgabe = 3
     NurBehoerdenintern = 4
+        nach_Genehmigung = 5
+        selektiv = 6
   End Enum
 
   ''' <summary>

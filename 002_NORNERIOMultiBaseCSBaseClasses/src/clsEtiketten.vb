@@ -480,20 +480,20 @@ Public Class clsEtiketten
         ' Each line sits one line height after the previous one, in a box ten line heights
         ' tall. For example, Medium at Y 29 puts the lines at 26.3, 27.3, 28.3, 29.3 and 30.3.
         ' The first three lines are always drawn, whatever the rows mode.
-        NORNERIO.Standard.PDF.Functions.DrawTextBox(_Writer, Etikett.Zeile1, Pos_X + 1, Pos_Y, Pos_X + Etikett_Width, Pos_Y + Etikett_Zeilenhoehe * 10, Etikett_Font, Etikett_Aligment, Etikett_FontSize, 0, NORNERIO.Standard.PDF.Enums.FontStyle.Regular, 13, 0)
+        NORNERIO.Standard.PDF.Functions.DrawTextBox(_Writer, Etikett.Zeile1, Pos_X + 1, Pos_Y, Pos_X + Etikett_Width, Pos_Y + Etikett_Zeilenhoehe * 10, Etikett_Font, Etikett_Aligment, Etikett_FontSize, 0, NORNERIO.Standard.PDF.Enums.FontStyle.NORMAL, 13, 0)
         Pos_Y += Etikett_Zeilenhoehe
-        NORNERIO.Standard.PDF.Functions.DrawTextBox(_Writer, Etikett.Zeile2, Pos_X + 1, Pos_Y, Pos_X + Etikett_Width, Pos_Y + Etikett_Zeilenhoehe * 10, Etikett_Font, Etikett_Aligment, Etikett_FontSize, 0, NORNERIO.Standard.PDF.Enums.FontStyle.Regular, 13, 0)
+        NORNERIO.Standard.PDF.Functions.DrawTextBox(_Writer, Etikett.Zeile2, Pos_X + 1, Pos_Y, Pos_X + Etikett_Width, Pos_Y + Etikett_Zeilenhoehe * 10, Etikett_Font, Etikett_Aligment, Etikett_FontSize, 0, NORNERIO.Standard.PDF.Enums.FontStyle.NORMAL, 13, 0)
         Pos_Y += Etikett_Zeilenhoehe
-        NORNERIO.Standard.PDF.Functions.DrawTextBox(_Writer, Etikett.Zeile3, Pos_X + 1, Pos_Y, Pos_X + Etikett_Width, Pos_Y + Etikett_Zeilenhoehe * 10, Etikett_Font, Etikett_Aligment, Etikett_FontSize, 0, NORNERIO.Standard.PDF.Enums.FontStyle.Regular, 13, 0)
+        NORNERIO.Standard.PDF.Functions.DrawTextBox(_Writer, Etikett.Zeile3, Pos_X + 1, Pos_Y, Pos_X + Etikett_Width, Pos_Y + Etikett_Zeilenhoehe * 10, Etikett_Font, Etikett_Aligment, Etikett_FontSize, 0, NORNERIO.Standard.PDF.Enums.FontStyle.NORMAL, 13, 0)
         Select Case Etikett_RowsMode
             Case eRowsMode.VierZeilen, eRowsMode.FuenfZeilen
                 Pos_Y += Etikett_Zeilenhoehe
-                NORNERIO.Standard.PDF.Functions.DrawTextBox(_Writer, Etikett.Zeile4, Pos_X + 1, Pos_Y, Pos_X + Etikett_Width, Pos_Y + Etikett_Zeilenhoehe * 10, Etikett_Font, Etikett_Aligment, Etikett_FontSize, 0, NORNERIO.Standard.PDF.Enums.FontStyle.Regular, 13, 0)
+                NORNERIO.Standard.PDF.Functions.DrawTextBox(_Writer, Etikett.Zeile4, Pos_X + 1, Pos_Y, Pos_X + Etikett_Width, Pos_Y + Etikett_Zeilenhoehe * 10, Etikett_Font, Etikett_Aligment, Etikett_FontSize, 0, NORNERIO.Standard.PDF.Enums.FontStyle.NORMAL, 13, 0)
         End Select
         Select Case Etikett_RowsMode
             Case eRowsMode.FuenfZeilen
                 Pos_Y += Etikett_Zeilenhoehe
-                NORNERIO.Standard.PDF.Functions.DrawTextBox(_Writer, Etikett.Zeile5, Pos_X + 1, Pos_Y, Pos_X + Etikett_Width, Pos_Y + Etikett_Zeilenhoehe * 10, Etikett_Font, Etikett_Aligment, Etikett_FontSize, 0, NORNERIO.Standard.PDF.Enums.FontStyle.Regular, 13, 0)
+                NORNERIO.Standard.PDF.Functions.DrawTextBox(_Writer, Etikett.Zeile5, Pos_X + 1, Pos_Y, Pos_X + Etikett_Width, Pos_Y + Etikett_Zeilenhoehe * 10, Etikett_Font, Etikett_Aligment, Etikett_FontSize, 0, NORNERIO.Standard.PDF.Enums.FontStyle.NORMAL, 13, 0)
         End Select
     End Sub
 

@@ -484,7 +484,7 @@ Public Class clsFFHKBSItems
 
         If _App.Database.OLEDBConnection Is Nothing Then Exit Sub
         If Jahr = 0 Then Exit Sub
-        If Bundesland = NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Unbekannt Then Exit Sub
+        If Bundesland = NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.None Then Exit Sub
         If ID_Art = 0 Then Exit Sub
         If GUID_Ort.Trim = "" Then Exit Sub
 
@@ -504,7 +504,7 @@ Public Class clsFFHKBSItems
 
         If _App.Database.OLEDBConnection Is Nothing Then Exit Sub
         If Jahr = 0 Then Exit Sub
-        If Bundesland = NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Unbekannt Then Exit Sub
+        If Bundesland = NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.None Then Exit Sub
         If ID_Art = 0 Then Exit Sub
         If GUID_Ort.Trim = "" Then Exit Sub
 

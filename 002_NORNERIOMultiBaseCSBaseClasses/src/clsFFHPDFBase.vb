@@ -164,7 +164,7 @@ Public MustInherit Class clsFFHPDFBase
 
 #Region "Dokument"
     Protected Function NeuesDokument() As PDF.Engine.PdfLegacyDocument
-        Dim Dokument As New PDF.Engine.PdfLegacyDocument(RandOben, RandLinks, 52, 55, PDF.Engine.PdfPageOrientation.Portrait, PDF.Engine.PdfLegacyDocument.eCompression.RunLenght, PDF.Engine.PdfLegacyDocument.ePageSize.A4)
+        Dim Dokument As New PDF.Engine.PdfLegacyDocument(RandOben, RandLinks, 52, 55, PDF.Engine.PdfPageOrientation.Portrait, PDF.Engine.PdfLegacyDocument.eCompression.Best, PDF.Engine.PdfLegacyDocument.ePageSize.A4)
         ' Header and footer come from the AddBasisContent handler, so body code never adds them
         ' itself.
         AddHandler Dokument.AddBasisContent, AddressOf AddContentEx_KopfUndFuss

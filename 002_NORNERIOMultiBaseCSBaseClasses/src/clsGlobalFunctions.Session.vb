@@ -11,7 +11,7 @@ Partial Public Class clsGlobalFunctions
     ''' Sets Date_Changed to now on the record GUID of a synchronised table, so the cloud sync sends it again.
     ''' With an empty GUID, InList names the records: a comma list of formatted GUIDs or a sub-select of GUIDs.
     ''' </summary>
-    Public Shared Function UpdateChangeDateByGUID(App As clsApplication, Table As clsCloudTables.eCloudTables, GUID As String, Optional InList As String = "") As Integer
+    Public Shared Function UpdateChangeDateByGUID(App As clsApplication, Table As clsCloudTables.eCloudTables, Optional GUID As String = "", Optional InList As String = "") As Integer
         Dim oTable As New clsCloudTable(App, Table)
         If oTable.TableName = "" OrElse oTable.GUID_FieldName = "" Then Return 0
         If GUID_Empty(GUID) = False Then

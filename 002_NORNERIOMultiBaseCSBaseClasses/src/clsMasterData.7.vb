@@ -1877,8 +1877,8 @@ Partial Public Class clsMasterData
               ' value. Every other status, including a DBNull id read as 0, gets its own
               ' Art_Wissenschaftlich copied in.
               Select Case Global.NORNERIO.Standard.Components.clsGlobalFunctions.NZ(rws.Item("ID_TaxaStatus"), 0)
-                Case clsEnums.eTaxaStatus.valide
-                Case clsEnums.eTaxaStatus.synonym
+                Case clsEnums.eTaxaStatus.TaxaGueltig
+                Case clsEnums.eTaxaStatus.TaxaSynonym
                   ' A synonym gets an empty valid name.
                   rws.Item("Art_Wissenschaftlich_Valid") = ""
                 Case Else
@@ -1893,8 +1893,8 @@ Partial Public Class clsMasterData
               ' Same rule as the valid name: valide keeps the parent author, synonym becomes
               ' empty, and any other status takes the row's own Autor.
               Select Case Global.NORNERIO.Standard.Components.clsGlobalFunctions.NZ(rws.Item("ID_TaxaStatus"), 0)
-                Case clsEnums.eTaxaStatus.valide
-                Case clsEnums.eTaxaStatus.synonym
+                Case clsEnums.eTaxaStatus.TaxaGueltig
+                Case clsEnums.eTaxaStatus.TaxaSynonym
                   ' A synonym gets an empty valid author.
                   rws.Item("Autor_Valid") = ""
                 Case Else

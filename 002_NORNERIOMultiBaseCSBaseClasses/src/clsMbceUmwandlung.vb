@@ -62,7 +62,7 @@ Public NotInheritable Class clsMbceUmwandlung
 		If Austausch.Count = 0 Then Return Dateien
 		Dim Konverter As String = IO.Path.Combine(AppContext.BaseDirectory, cProgramm)
 		If Not IO.File.Exists(Konverter) Then
-			DevEx.clsTaskDialog.ZeigeMeldung(Besitzer, "MBCE-Konverter nicht gefunden",
+			NORNERIO.Standard.Controls.DevEx.clsTaskDialog.ZeigeMeldung(Besitzer, "MBCE-Konverter nicht gefunden",
 				"Die Datei liegt im alten Austauschformat vor. Sie muss vor dem " _
 				& If(lIstImport, "Import", "Öffnen") _
 				& " mit dem MBCE-Konverter in eine .mbs-Datei umgewandelt werden," _
@@ -73,7 +73,7 @@ Public NotInheritable Class clsMbceUmwandlung
 		Dim Liste As String = String.Join(vbCrLf, Austausch.Select(Function(s) "»" & IO.Path.GetFileName(s) & "«"))
 		Dim lEine As Boolean = (Austausch.Count = 1)
 		Dim lImport = If(lIstImport, "importieren", "öffnen")
-		If DevEx.clsTaskDialog.ZeigeMeldung(Besitzer,
+		If NORNERIO.Standard.Controls.DevEx.clsTaskDialog.ZeigeMeldung(Besitzer,
 			If(lEine, "Datei", "Dateien") & " umwandeln und " & lImport & "?",
 			If(lEine, "Diese Datei liegt", "Diese Dateien liegen") & " im alten Austauschformat vor," _
 			& " das MultiBaseCS nicht mehr direkt " & If(lIstImport, "importiert", "öffnet") & ":" & vbCrLf & vbCrLf _
@@ -97,7 +97,7 @@ Public NotInheritable Class clsMbceUmwandlung
 			' The first failed conversion cancels the whole batch. Targets already written
 			' stay on disk.
 			If Not Umwandeln(Besitzer, Konverter, Datei, Ziel, lFehler, Uebersprungen) Then
-				DevEx.clsTaskDialog.ZeigeMeldung(Besitzer, "Umwandlung fehlgeschlagen",
+				NORNERIO.Standard.Controls.DevEx.clsTaskDialog.ZeigeMeldung(Besitzer, "Umwandlung fehlgeschlagen",
 					"Die Datei »" & IO.Path.GetFileName(Datei) & "« konnte nicht umgewandelt werden. " _
 					& If(lIstImport, "Der Import wird nicht gestartet.", "Die Datenbank wird nicht geöffnet.") _
 					& If(lFehler <> "", vbCrLf & vbCrLf & lFehler, ""),
@@ -109,7 +109,7 @@ Public NotInheritable Class clsMbceUmwandlung
 		' Skipped content is confirmed once after all conversions. Declining returns Nothing
 		' for the whole batch.
 		If Uebersprungen.Count > 0 Then
-			If DevEx.clsTaskDialog.ZeigeMeldung(Besitzer, "Nicht alles umgewandelt",
+			If NORNERIO.Standard.Controls.DevEx.clsTaskDialog.ZeigeMeldung(Besitzer, "Nicht alles umgewandelt",
 				"Bei der Umwandlung wurde Folgendes übersprungen und fehlt deshalb in der .mbs-Datei:" _
 				& vbCrLf & vbCrLf & String.Join(vbCrLf, Uebersprungen) & vbCrLf & vbCrLf _
 				& "Möchten Sie trotzdem " & lImport & "?", Titel,
@@ -176,8 +176,7 @@ Public NotInheritable Class clsMbceUmwandlung
 		Dim Startinfo As New ProcessStartInfo(Programm)
 		' ArgumentList quotes each path separately, so paths containing spaces reach the
 		' converter as single arguments.
-		Startinfo.ArgumentList.Add(Quelle)
-		Startinfo.ArgumentList.Add(Ziel)
+		Startinfo.Arguments = """" & Quelle & """ """ & Ziel & """"
 		Startinfo.UseShellExecute = False
 		Startinfo.CreateNoWindow = True
 		Startinfo.RedirectStandardOutput = True

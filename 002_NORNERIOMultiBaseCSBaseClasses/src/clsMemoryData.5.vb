@@ -65,6 +65,12 @@ Partial Public Class clsMemoryData
         Herausgabe = 58
         LRTArtenListe = 59
 
+        Bearbeiter = 60
+        MappingType = 61
+        Artliste = 62
+        DataAccuracy = 63
+        Detailfelder = 64
+        NachweisGenauigkeit = 65
     End Enum
 #End Region
 

@@ -144,7 +144,7 @@ Public Class clsMultiImport
             Select Case Application.Database.DBMS
                 Case eDBMS.eAccess
                     Debug.Print("")
-                Case eDBMS.DBFirebird
+                Case eDBMS.Firebird2_1_ODBC
                     Debug.Print("")
 
                 Case eDBMS.eMySQL

@@ -947,7 +947,7 @@ Public Class clsMultiImport_Beobachtung
             If New_Anzahl.ToLower.Contains("c1") = True Then
                 AnzahlMin = Nothing
                 AnzahlMax = Nothing
-                ID_GenauigkeitAnzahl = clsEnums.eGenauigkeit_Anzahl.unbekannt
+                ID_GenauigkeitAnzahl = clsEnums.eGenauigkeit_Anzahl.Keine_Angaben
                 ' c1 to c3 carry no count; they only set the evidence level and mark the count as
                 ' unknown.
                 ID_Nachweissicherheit = clsEnums.eNachweissicherheit.c1
@@ -956,13 +956,13 @@ Public Class clsMultiImport_Beobachtung
             ElseIf New_Anzahl.ToLower.Contains("c2") = True Then
                 AnzahlMin = Nothing
                 AnzahlMax = Nothing
-                ID_GenauigkeitAnzahl = clsEnums.eGenauigkeit_Anzahl.unbekannt
+                ID_GenauigkeitAnzahl = clsEnums.eGenauigkeit_Anzahl.Keine_Angaben
                 ID_Nachweissicherheit = clsEnums.eNachweissicherheit.c2
                 Return True
             ElseIf New_Anzahl.ToLower.Contains("c3") = True Then
                 AnzahlMin = Nothing
                 AnzahlMax = Nothing
-                ID_GenauigkeitAnzahl = clsEnums.eGenauigkeit_Anzahl.unbekannt
+                ID_GenauigkeitAnzahl = clsEnums.eGenauigkeit_Anzahl.Keine_Angaben
                 ID_Nachweissicherheit = clsEnums.eNachweissicherheit.c3
                 Return True
 
@@ -1024,7 +1024,7 @@ Public Class clsMultiImport_Beobachtung
                     'Anzeige für: Ja, Anzahl 'mindestens'
                     AnzahlMin = CInt(New_Anzahl.Trim)
                     AnzahlMax = Nothing
-                    ID_GenauigkeitAnzahl = clsEnums.eGenauigkeit_Anzahl.mehr_als
+                    ID_GenauigkeitAnzahl = clsEnums.eGenauigkeit_Anzahl.Minimum
                     Return True
                 End If
                 'Anzahl ca.
@@ -1047,7 +1047,7 @@ Public Class clsMultiImport_Beobachtung
                     'Anzeige für: Ja, Anzahl 'ca.'
                     AnzahlMin = CInt(New_Anzahl.Trim)
                     AnzahlMax = Nothing
-                    ID_GenauigkeitAnzahl = clsEnums.eGenauigkeit_Anzahl.about
+                    ID_GenauigkeitAnzahl = clsEnums.eGenauigkeit_Anzahl.Schaetzung
                     Return True
                 End If
 

@@ -397,8 +397,8 @@ Public Class clsPDFMaps
             xMaxWGS84 = oExt.MaxX
             yMaxWGS84 = oExt.MaxY
             'Extents in ein kartesisches Koordinatensystem projezieren
-            _App.NetObjects.Projection.ProjectPoint(xMinWGS84, yMinWGS84, eKnownEPSGSystems.WGS1984, eKnownEPSGSystems.Google_Web_Mercator)
-            _App.NetObjects.Projection.ProjectPoint(xMaxWGS84, yMaxWGS84, eKnownEPSGSystems.WGS1984, eKnownEPSGSystems.Google_Web_Mercator)
+            _App.NetObjects.Projection.ProjectPoint(xMinWGS84, yMinWGS84, eKnownEPSGSystems.Geogr_Koordinaten_WGS_84, eKnownEPSGSystems.WebTileServer_WGS84_Web_Mercator)
+            _App.NetObjects.Projection.ProjectPoint(xMaxWGS84, yMaxWGS84, eKnownEPSGSystems.Geogr_Koordinaten_WGS_84, eKnownEPSGSystems.WebTileServer_WGS84_Web_Mercator)
 
             ' The spans are compared after projecting to Web Mercator, where a square on the
             ' ground stays square. Raw WGS84 degree spans would overstate the width by about
@@ -1641,14 +1641,14 @@ Public Class clsPDFMaps
             Dim xy_yMin As Double = yMin
             Dim xy_xMax As Double = xMax
             Dim xy_yMax As Double = yMax
-            Me.Projection.ProjectPoint(xy_xMin, xy_yMin, eKnownEPSGSystems.WGS1984, eKnownEPSGSystems.Google_Web_Mercator)
-            Me.Projection.ProjectPoint(xy_xMax, xy_yMax, eKnownEPSGSystems.WGS1984, eKnownEPSGSystems.Google_Web_Mercator)
+            Me.Projection.ProjectPoint(xy_xMin, xy_yMin, eKnownEPSGSystems.Geogr_Koordinaten_WGS_84, eKnownEPSGSystems.WebTileServer_WGS84_Web_Mercator)
+            Me.Projection.ProjectPoint(xy_xMax, xy_yMax, eKnownEPSGSystems.Geogr_Koordinaten_WGS_84, eKnownEPSGSystems.WebTileServer_WGS84_Web_Mercator)
             xy_xMin -= Me.Puffer
             xy_yMin -= Me.Puffer
             xy_xMax += Me.Puffer
             xy_yMax += Me.Puffer
-            Me.Projection.ProjectPoint(xy_xMin, xy_yMin, eKnownEPSGSystems.Google_Web_Mercator, eKnownEPSGSystems.WGS1984)
-            Me.Projection.ProjectPoint(xy_xMax, xy_yMax, eKnownEPSGSystems.Google_Web_Mercator, eKnownEPSGSystems.WGS1984)
+            Me.Projection.ProjectPoint(xy_xMin, xy_yMin, eKnownEPSGSystems.WebTileServer_WGS84_Web_Mercator, eKnownEPSGSystems.Geogr_Koordinaten_WGS_84)
+            Me.Projection.ProjectPoint(xy_xMax, xy_yMax, eKnownEPSGSystems.WebTileServer_WGS84_Web_Mercator, eKnownEPSGSystems.Geogr_Koordinaten_WGS_84)
             xMin = xy_xMin
             xMax = xy_xMax
             yMin = xy_yMin

@@ -43,7 +43,7 @@ Partial Public Class clsReferenzEditor
         ' Enum.GetValues, which is sorted by value.
         For Each oValue In [Enum].GetValues(GetType(clsEnums.eTaxaStatus))
             ' The Ungültig status is listed only when AllowInvalidTaxa is True.
-            If oValue = clsEnums.eTaxaStatus.Ungültig Then
+            If oValue = clsEnums.eTaxaStatus.TaxaUngueltig Then
                 If AllowInvalidTaxa = False Then
                     Continue For
                 End If

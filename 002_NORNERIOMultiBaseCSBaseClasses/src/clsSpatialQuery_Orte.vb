@@ -102,7 +102,7 @@ Public Class clsSpatialQuery_Orte
     ''' in EPSG 4326. The value -9999 marks an unset bound, so with no geometries all four
     ''' bounds stay -9999. For example, envelopes (1,2)-(3,4) and (0,5)-(2,6) give (0,2)-(3,6).
     ''' </summary>
-    Default Public ReadOnly Property Geometries_Extent(Optional ByVal Buffer As Double = 0.0) As Extent
+    Public ReadOnly Property Geometries_Extent(Optional ByVal Buffer As Double = 0.0) As Extent
         Get
             Dim poGeometry As Geometry = Nothing
 

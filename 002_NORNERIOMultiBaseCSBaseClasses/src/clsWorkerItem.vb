@@ -208,6 +208,18 @@ Public Class clsWorkerItem
 	''' <summary>Returns or sets the log error items.</summary>
 	Public Property LogErrorItems As New List(Of String)
 
+	''' <summary>The lines of a stored log (a JSON list of strings), numbered from 1 for the report.</summary>
+	Public Shared Function ProtokollZeilen(Json As String) As List(Of KeyValuePair(Of String, String))
+		Dim Zeilen As New List(Of KeyValuePair(Of String, String))
+		If String.IsNullOrWhiteSpace(Json) Then Return Zeilen
+		Dim Eintraege = Newtonsoft.Json.JsonConvert.DeserializeObject(Of List(Of String))(Json)
+		If Eintraege Is Nothing Then Return Zeilen
+		For i As Integer = 0 To Eintraege.Count - 1
+			Zeilen.Add(New KeyValuePair(Of String, String)(CStr(i + 1), Eintraege(i)))
+		Next
+		Return Zeilen
+	End Function
+
 	''' <summary>Returns the list of property tags.</summary>
 	Public ReadOnly Property Properties As Dictionary(Of String, String)
 		Get

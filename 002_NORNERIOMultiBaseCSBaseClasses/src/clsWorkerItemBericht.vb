@@ -66,7 +66,7 @@ Public Class clsWorkerItemBericht
                 _Ausgegeben = Now
 
                 ' PDF-Dokument
-                _Doc = New PdfLegacyDocument(60, 70, 40, 42, PdfPageOrientation.Portrait, PdfLegacyDocument.eCompression.UseCompression, PdfLegacyDocument.ePageSize.DIN_A4)
+                _Doc = New PdfLegacyDocument(60, 70, 40, 42, PdfPageOrientation.Portrait, PdfLegacyDocument.eCompression.Best, PdfLegacyDocument.ePageSize.A4)
                 _Doc.AddAdressBoxLines = False
                 _Doc.AddPfalzMarkers = False
                 _Doc.AddPfalzMarkersOnlyOnPageOne = False

@@ -146,7 +146,7 @@ Partial Class ctlActions
         Me.txtPfad.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtPfad.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtPfad.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtPfad.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ArrowDown
+        Me.txtPfad.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtPfad.ButtonImageUser = Nothing
         Me.txtPfad.ButtonTabStop = False
         Me.txtPfad.ButtonToolTip = ""
@@ -198,7 +198,7 @@ Partial Class ctlActions
         Me.txtPfad.TextColor = System.Drawing.Color.Black
         Me.txtPfad.TextReadOnlyBackColor = System.Drawing.Color.White
         Me.txtPfad.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtPfad.Type = NORNERIO.Standard.Controls.Eingabe.eType.Texteingabe
+        Me.txtPfad.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtPfad.Value = ""
         Me.txtPfad.ValueMember = ""
         '
@@ -420,7 +420,7 @@ Partial Class ctlActions
         Me.cboDefaultFlagService.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboDefaultFlagService.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboDefaultFlagService.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboDefaultFlagService.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ArrowDown
+        Me.cboDefaultFlagService.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboDefaultFlagService.ButtonImageUser = Nothing
         Me.cboDefaultFlagService.ButtonTabStop = False
         Me.cboDefaultFlagService.ButtonToolTip = ""
@@ -473,7 +473,7 @@ Partial Class ctlActions
         Me.cboDefaultFlagService.TextColor = System.Drawing.Color.Black
         Me.cboDefaultFlagService.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboDefaultFlagService.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboDefaultFlagService.Type = NORNERIO.Standard.Controls.Eingabe.eType.TexteingabeMitList
+        Me.cboDefaultFlagService.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboDefaultFlagService.Value = ""
         Me.cboDefaultFlagService.ValueMember = ""
         '
@@ -485,7 +485,7 @@ Partial Class ctlActions
         Me.txtDefaultQuelle.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtDefaultQuelle.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtDefaultQuelle.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtDefaultQuelle.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ArrowDown
+        Me.txtDefaultQuelle.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtDefaultQuelle.ButtonImageUser = Nothing
         Me.txtDefaultQuelle.ButtonTabStop = False
         Me.txtDefaultQuelle.ButtonToolTip = ""
@@ -538,7 +538,7 @@ Partial Class ctlActions
         Me.txtDefaultQuelle.TextColor = System.Drawing.Color.Black
         Me.txtDefaultQuelle.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtDefaultQuelle.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtDefaultQuelle.Type = NORNERIO.Standard.Controls.Eingabe.eType.Texteingabe
+        Me.txtDefaultQuelle.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtDefaultQuelle.Value = ""
         Me.txtDefaultQuelle.ValueMember = ""
         '
@@ -573,7 +573,7 @@ Partial Class ctlActions
         Me.txtMaxPictureWidth.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtMaxPictureWidth.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtMaxPictureWidth.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtMaxPictureWidth.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ArrowDown
+        Me.txtMaxPictureWidth.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtMaxPictureWidth.ButtonImageUser = Nothing
         Me.txtMaxPictureWidth.ButtonTabStop = False
         Me.txtMaxPictureWidth.ButtonToolTip = ""
@@ -625,7 +625,7 @@ Partial Class ctlActions
         Me.txtMaxPictureWidth.TextColor = System.Drawing.Color.Black
         Me.txtMaxPictureWidth.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtMaxPictureWidth.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtMaxPictureWidth.Type = NORNERIO.Standard.Controls.Eingabe.eType.Texteingabe
+        Me.txtMaxPictureWidth.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtMaxPictureWidth.Value = ""
         Me.txtMaxPictureWidth.ValueMember = ""
         '
@@ -637,7 +637,7 @@ Partial Class ctlActions
         Me.txtMaxPictureHeight.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtMaxPictureHeight.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtMaxPictureHeight.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtMaxPictureHeight.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ArrowDown
+        Me.txtMaxPictureHeight.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtMaxPictureHeight.ButtonImageUser = Nothing
         Me.txtMaxPictureHeight.ButtonTabStop = False
         Me.txtMaxPictureHeight.ButtonToolTip = ""
@@ -689,7 +689,7 @@ Partial Class ctlActions
         Me.txtMaxPictureHeight.TextColor = System.Drawing.Color.Black
         Me.txtMaxPictureHeight.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtMaxPictureHeight.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtMaxPictureHeight.Type = NORNERIO.Standard.Controls.Eingabe.eType.Texteingabe
+        Me.txtMaxPictureHeight.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtMaxPictureHeight.Value = ""
         Me.txtMaxPictureHeight.ValueMember = ""
         '
@@ -701,7 +701,7 @@ Partial Class ctlActions
         Me.cboPictureFormat.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboPictureFormat.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboPictureFormat.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboPictureFormat.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ArrowDown
+        Me.cboPictureFormat.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboPictureFormat.ButtonImageUser = Nothing
         Me.cboPictureFormat.ButtonTabStop = False
         Me.cboPictureFormat.ButtonToolTip = ""
@@ -753,7 +753,7 @@ Partial Class ctlActions
         Me.cboPictureFormat.TextColor = System.Drawing.Color.Black
         Me.cboPictureFormat.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboPictureFormat.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboPictureFormat.Type = NORNERIO.Standard.Controls.Eingabe.eType.TexteingabeMitList
+        Me.cboPictureFormat.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboPictureFormat.Value = ""
         Me.cboPictureFormat.ValueMember = ""
         '
@@ -804,7 +804,7 @@ Partial Class ctlActions
         Me.txtShapeFile.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtShapeFile.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtShapeFile.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtShapeFile.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ArrowDown
+        Me.txtShapeFile.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtShapeFile.ButtonImageUser = Nothing
         Me.txtShapeFile.ButtonTabStop = False
         Me.txtShapeFile.ButtonToolTip = ""
@@ -856,7 +856,7 @@ Partial Class ctlActions
         Me.txtShapeFile.TextColor = System.Drawing.Color.Black
         Me.txtShapeFile.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtShapeFile.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtShapeFile.Type = NORNERIO.Standard.Controls.Eingabe.eType.Texteingabe
+        Me.txtShapeFile.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtShapeFile.Value = ""
         Me.txtShapeFile.ValueMember = ""
         '
@@ -884,7 +884,7 @@ Partial Class ctlActions
         Me.cboShapeField.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboShapeField.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboShapeField.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboShapeField.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ArrowDown
+        Me.cboShapeField.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboShapeField.ButtonImageUser = Nothing
         Me.cboShapeField.ButtonTabStop = False
         Me.cboShapeField.ButtonToolTip = ""
@@ -936,7 +936,7 @@ Partial Class ctlActions
         Me.cboShapeField.TextColor = System.Drawing.Color.Black
         Me.cboShapeField.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboShapeField.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboShapeField.Type = NORNERIO.Standard.Controls.Eingabe.eType.TexteingabeMitList
+        Me.cboShapeField.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboShapeField.Value = ""
         Me.cboShapeField.ValueMember = ""
         '
@@ -956,7 +956,7 @@ Partial Class ctlActions
         Me.cboShapeInfoStandardField.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboShapeInfoStandardField.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboShapeInfoStandardField.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboShapeInfoStandardField.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ArrowDown
+        Me.cboShapeInfoStandardField.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboShapeInfoStandardField.ButtonImageUser = Nothing
         Me.cboShapeInfoStandardField.ButtonTabStop = False
         Me.cboShapeInfoStandardField.ButtonToolTip = ""
@@ -1008,7 +1008,7 @@ Partial Class ctlActions
         Me.cboShapeInfoStandardField.TextColor = System.Drawing.Color.Black
         Me.cboShapeInfoStandardField.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboShapeInfoStandardField.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboShapeInfoStandardField.Type = NORNERIO.Standard.Controls.Eingabe.eType.TexteingabeMitList
+        Me.cboShapeInfoStandardField.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboShapeInfoStandardField.Value = ""
         Me.cboShapeInfoStandardField.ValueMember = ""
         '

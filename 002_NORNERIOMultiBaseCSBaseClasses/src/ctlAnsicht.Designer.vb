@@ -213,12 +213,12 @@ Partial Class ctlAnsicht
     Me.cboListFrozenColumns.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
     Me.cboListFrozenColumns.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
     Me.cboListFrozenColumns.BackGroundColor = System.Drawing.Color.Empty
-    Me.cboListFrozenColumns.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.KeinBild
+    Me.cboListFrozenColumns.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
     Me.cboListFrozenColumns.ButtonImageUser = Nothing
     Me.cboListFrozenColumns.ButtonTabStop = False
     Me.cboListFrozenColumns.ButtonToolTip = ""
     Me.cboListFrozenColumns.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.cboListFrozenColumns.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Disabled
+    Me.cboListFrozenColumns.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
     Me.cboListFrozenColumns.ContextMenuInt = Nothing
     Me.cboListFrozenColumns.DisplayMember = ""
     Me.cboListFrozenColumns.DisplayText = ""
@@ -265,7 +265,7 @@ Partial Class ctlAnsicht
     Me.cboListFrozenColumns.TextColor = System.Drawing.Color.Black
     Me.cboListFrozenColumns.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.cboListFrozenColumns.TextReadOnlyColor = System.Drawing.Color.Gray
-    Me.cboListFrozenColumns.Type = NORNERIO.Standard.Controls.Eingabe.eType.Auswahlliste
+    Me.cboListFrozenColumns.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
     Me.cboListFrozenColumns.Value = ""
     Me.cboListFrozenColumns.ValueMember = ""
     '
@@ -293,12 +293,12 @@ Partial Class ctlAnsicht
     Me.cboListItemFont.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
     Me.cboListItemFont.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
     Me.cboListItemFont.BackGroundColor = System.Drawing.Color.Empty
-    Me.cboListItemFont.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.KeinBild
+    Me.cboListItemFont.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
     Me.cboListItemFont.ButtonImageUser = Nothing
     Me.cboListItemFont.ButtonTabStop = False
     Me.cboListItemFont.ButtonToolTip = ""
     Me.cboListItemFont.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.cboListItemFont.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Disabled
+    Me.cboListItemFont.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
     Me.cboListItemFont.ContextMenuInt = Nothing
     Me.cboListItemFont.DisplayMember = ""
     Me.cboListItemFont.DisplayText = ""
@@ -345,7 +345,7 @@ Partial Class ctlAnsicht
     Me.cboListItemFont.TextColor = System.Drawing.Color.Black
     Me.cboListItemFont.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.cboListItemFont.TextReadOnlyColor = System.Drawing.Color.Gray
-    Me.cboListItemFont.Type = NORNERIO.Standard.Controls.Eingabe.eType.Auswahlliste
+    Me.cboListItemFont.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
     Me.cboListItemFont.Value = ""
     Me.cboListItemFont.ValueMember = ""
     '
@@ -365,12 +365,12 @@ Partial Class ctlAnsicht
     Me.cboListItemSize.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
     Me.cboListItemSize.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
     Me.cboListItemSize.BackGroundColor = System.Drawing.Color.Empty
-    Me.cboListItemSize.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.KeinBild
+    Me.cboListItemSize.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
     Me.cboListItemSize.ButtonImageUser = Nothing
     Me.cboListItemSize.ButtonTabStop = False
     Me.cboListItemSize.ButtonToolTip = ""
     Me.cboListItemSize.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.cboListItemSize.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Disabled
+    Me.cboListItemSize.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
     Me.cboListItemSize.ContextMenuInt = Nothing
     Me.cboListItemSize.DisplayMember = ""
     Me.cboListItemSize.DisplayText = ""
@@ -417,7 +417,7 @@ Partial Class ctlAnsicht
     Me.cboListItemSize.TextColor = System.Drawing.Color.Black
     Me.cboListItemSize.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.cboListItemSize.TextReadOnlyColor = System.Drawing.Color.Gray
-    Me.cboListItemSize.Type = NORNERIO.Standard.Controls.Eingabe.eType.Auswahlliste
+    Me.cboListItemSize.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
     Me.cboListItemSize.Value = ""
     Me.cboListItemSize.ValueMember = ""
     '
@@ -429,12 +429,12 @@ Partial Class ctlAnsicht
     Me.cboRaster.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
     Me.cboRaster.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
     Me.cboRaster.BackGroundColor = System.Drawing.Color.Empty
-    Me.cboRaster.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.KeinBild
+    Me.cboRaster.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
     Me.cboRaster.ButtonImageUser = Nothing
     Me.cboRaster.ButtonTabStop = False
     Me.cboRaster.ButtonToolTip = ""
     Me.cboRaster.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.cboRaster.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Disabled
+    Me.cboRaster.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
     Me.cboRaster.ContextMenuInt = Nothing
     Me.cboRaster.DisplayMember = ""
     Me.cboRaster.DisplayText = ""
@@ -481,7 +481,7 @@ Partial Class ctlAnsicht
     Me.cboRaster.TextColor = System.Drawing.Color.Black
     Me.cboRaster.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.cboRaster.TextReadOnlyColor = System.Drawing.Color.Gray
-    Me.cboRaster.Type = NORNERIO.Standard.Controls.Eingabe.eType.Auswahlliste
+    Me.cboRaster.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
     Me.cboRaster.Value = ""
     Me.cboRaster.ValueMember = ""
     '
@@ -501,12 +501,12 @@ Partial Class ctlAnsicht
     Me.cboNotation.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
     Me.cboNotation.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
     Me.cboNotation.BackGroundColor = System.Drawing.Color.Empty
-    Me.cboNotation.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.KeinBild
+    Me.cboNotation.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
     Me.cboNotation.ButtonImageUser = Nothing
     Me.cboNotation.ButtonTabStop = False
     Me.cboNotation.ButtonToolTip = ""
     Me.cboNotation.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.cboNotation.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Disabled
+    Me.cboNotation.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
     Me.cboNotation.ContextMenuInt = Nothing
     Me.cboNotation.DisplayMember = ""
     Me.cboNotation.DisplayText = ""
@@ -553,7 +553,7 @@ Partial Class ctlAnsicht
     Me.cboNotation.TextColor = System.Drawing.Color.Black
     Me.cboNotation.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.cboNotation.TextReadOnlyColor = System.Drawing.Color.Gray
-    Me.cboNotation.Type = NORNERIO.Standard.Controls.Eingabe.eType.Auswahlliste
+    Me.cboNotation.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
     Me.cboNotation.Value = ""
     Me.cboNotation.ValueMember = ""
     '
@@ -666,12 +666,12 @@ Partial Class ctlAnsicht
     Me.cboVisualTheme.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
     Me.cboVisualTheme.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
     Me.cboVisualTheme.BackGroundColor = System.Drawing.Color.Empty
-    Me.cboVisualTheme.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.KeinBild
+    Me.cboVisualTheme.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
     Me.cboVisualTheme.ButtonImageUser = Nothing
     Me.cboVisualTheme.ButtonTabStop = False
     Me.cboVisualTheme.ButtonToolTip = ""
     Me.cboVisualTheme.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.cboVisualTheme.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Disabled
+    Me.cboVisualTheme.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
     Me.cboVisualTheme.ContextMenuInt = Nothing
     Me.cboVisualTheme.DisplayMember = ""
     Me.cboVisualTheme.DisplayText = ""
@@ -718,7 +718,7 @@ Partial Class ctlAnsicht
     Me.cboVisualTheme.TextColor = System.Drawing.Color.Black
     Me.cboVisualTheme.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.cboVisualTheme.TextReadOnlyColor = System.Drawing.Color.Gray
-    Me.cboVisualTheme.Type = NORNERIO.Standard.Controls.Eingabe.eType.Auswahlliste
+    Me.cboVisualTheme.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
     Me.cboVisualTheme.Value = ""
     Me.cboVisualTheme.ValueMember = ""
     '

@@ -64,34 +64,34 @@ Public Class ctlAnsicht
     End With
     With cboNotation
       .Clear()
-      .AddItem(eNotationGeographischeKoordinaten.Keine, "Dezimalanzeige / ohne Notation")
-      .AddItem(eNotationGeographischeKoordinaten.Dezimalgrad_0000__, "Dezimalgrad (000 , 0000 °)")
-      .AddItem(eNotationGeographischeKoordinaten.GradDezimalminute_000__00__0000, "Grad, Dezimalminute (000 ° 00 , 0000)")
-      .AddItem(eNotationGeographischeKoordinaten.GradMinuteDezimalsekunde_000__00__00_0000, "Grad, Minute, Dezimalsekunde (000 ° 00 ' 00 , 0000)")
-      .AddItem(eNotationGeographischeKoordinaten.GradMinuteSekunde_000__00__00, "Grad, Minute, Sekunde (000 ° 00 ' 00 '')")
-      .Value = CStr(eNotationGeographischeKoordinaten.Keine)
+      .AddItem(eNotationGeographischeKoordinaten.Dezimal, "Dezimalanzeige / ohne Notation")
+      .AddItem(eNotationGeographischeKoordinaten.Dezimalgrad, "Dezimalgrad (000 , 0000 °)")
+      .AddItem(eNotationGeographischeKoordinaten.Grad_Dezimalminute, "Grad, Dezimalminute (000 ° 00 , 0000)")
+      .AddItem(eNotationGeographischeKoordinaten.Grad_Minute_DezimalSekunde, "Grad, Minute, Dezimalsekunde (000 ° 00 ' 00 , 0000)")
+      .AddItem(eNotationGeographischeKoordinaten.Grad_Minute_Sekunde, "Grad, Minute, Sekunde (000 ° 00 ' 00 '')")
+      .Value = CStr(eNotationGeographischeKoordinaten.Dezimal)
     End With
     With cboRaster
       .Clear()
-      .AddItem(eRasterType.TK_25, "TK-25")
-      .AddItem(eRasterType.LAEA, "LAEA")
-      .Value = CStr(eRasterType.TK_25)
+      .AddItem(eRasterType.Germany_TK_25, "TK-25")
+      .AddItem(eRasterType.Germany_ETRS_LAEA_10, "LAEA")
+      .Value = CStr(eRasterType.Germany_TK_25)
     End With
     With cboListItemSize
       .IsSorted = False
       .Clear()
-      .AddItem(eListItemSize.Klein, "Klein")
-      .AddItem(eListItemSize.Normal, "Mittel")
-      .AddItem(eListItemSize.Groß, "Groß")
-      .Value = CStr(eListItemSize.Klein)
+      .AddItem(eListItemSize.Small, "Klein")
+      .AddItem(eListItemSize.Medium, "Mittel")
+      .AddItem(eListItemSize.Large, "Groß")
+      .Value = CStr(eListItemSize.Small)
     End With
     With cboListItemFont
       .IsSorted = False
       .Clear()
       .AddItem(eListItemFont.Calibri, "Calibri")
-      .AddItem(eListItemFont.Microsoft_Sans_Serif, "Microsoft Sans Serif")
-      .AddItem(eListItemFont.Segoe_UI, "Segoe UI")
-      .Value = CStr(eListItemFont.Microsoft_Sans_Serif)
+      .AddItem(eListItemFont.MicrosoftSansSerif, "Microsoft Sans Serif")
+      .AddItem(eListItemFont.SegoeUI, "Segoe UI")
+      .Value = CStr(eListItemFont.MicrosoftSansSerif)
     End With
     ' Allowed values are 0 to 5. 0 means no frozen columns and is the default.
     With cboListFrozenColumns

@@ -139,10 +139,10 @@ Partial Class ctlBatBase
         Me.txtSMTPPassword.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtSMTPPassword.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtSMTPPassword.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtSMTPPassword.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Undefiniert
+        Me.txtSMTPPassword.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtSMTPPassword.ButtonTabStop = False
         Me.txtSMTPPassword.ButtonToolTip = ""
-        Me.txtSMTPPassword.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CLB_Definierbar
+        Me.txtSMTPPassword.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtSMTPPassword.ContextMenuInt = Nothing
         Me.txtSMTPPassword.DisplayText = ""
         Me.txtSMTPPassword.EingabeToolTip = ""
@@ -177,7 +177,7 @@ Partial Class ctlBatBase
         Me.txtSMTPPassword.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtSMTPPassword.TextColor = System.Drawing.Color.Black
         Me.txtSMTPPassword.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtSMTPPassword.Type = NORNERIO.Standard.Controls.Eingabe.eType.Passwort
+        Me.txtSMTPPassword.Type = NORNERIO.Standard.Controls.Eingabe.eType.Password
         Me.txtSMTPPassword.Value = ""
         '
         'txtSMTPUsername
@@ -188,10 +188,10 @@ Partial Class ctlBatBase
         Me.txtSMTPUsername.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtSMTPUsername.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtSMTPUsername.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtSMTPUsername.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Undefiniert
+        Me.txtSMTPUsername.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtSMTPUsername.ButtonTabStop = False
         Me.txtSMTPUsername.ButtonToolTip = ""
-        Me.txtSMTPUsername.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CLB_Definierbar
+        Me.txtSMTPUsername.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtSMTPUsername.ContextMenuInt = Nothing
         Me.txtSMTPUsername.DisplayText = ""
         Me.txtSMTPUsername.EingabeToolTip = ""
@@ -226,7 +226,7 @@ Partial Class ctlBatBase
         Me.txtSMTPUsername.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtSMTPUsername.TextColor = System.Drawing.Color.Black
         Me.txtSMTPUsername.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtSMTPUsername.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtSMTPUsername.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtSMTPUsername.Value = ""
         '
         'txtSMTPServer
@@ -237,10 +237,10 @@ Partial Class ctlBatBase
         Me.txtSMTPServer.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtSMTPServer.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtSMTPServer.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtSMTPServer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Undefiniert
+        Me.txtSMTPServer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtSMTPServer.ButtonTabStop = False
         Me.txtSMTPServer.ButtonToolTip = ""
-        Me.txtSMTPServer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CLB_Definierbar
+        Me.txtSMTPServer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtSMTPServer.ContextMenuInt = Nothing
         Me.txtSMTPServer.DisplayText = ""
         Me.txtSMTPServer.EingabeToolTip = ""
@@ -275,7 +275,7 @@ Partial Class ctlBatBase
         Me.txtSMTPServer.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtSMTPServer.TextColor = System.Drawing.Color.Black
         Me.txtSMTPServer.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtSMTPServer.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtSMTPServer.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtSMTPServer.Value = ""
         '
         'txtSMTPSenderAdress
@@ -286,10 +286,10 @@ Partial Class ctlBatBase
         Me.txtSMTPSenderAdress.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtSMTPSenderAdress.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtSMTPSenderAdress.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtSMTPSenderAdress.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Undefiniert
+        Me.txtSMTPSenderAdress.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtSMTPSenderAdress.ButtonTabStop = False
         Me.txtSMTPSenderAdress.ButtonToolTip = ""
-        Me.txtSMTPSenderAdress.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CLB_Definierbar
+        Me.txtSMTPSenderAdress.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtSMTPSenderAdress.ContextMenuInt = Nothing
         Me.txtSMTPSenderAdress.DisplayText = ""
         Me.txtSMTPSenderAdress.EingabeToolTip = ""
@@ -324,7 +324,7 @@ Partial Class ctlBatBase
         Me.txtSMTPSenderAdress.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtSMTPSenderAdress.TextColor = System.Drawing.Color.Black
         Me.txtSMTPSenderAdress.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtSMTPSenderAdress.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtSMTPSenderAdress.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtSMTPSenderAdress.Value = ""
         '
         'txtSMTPSenderName
@@ -335,10 +335,10 @@ Partial Class ctlBatBase
         Me.txtSMTPSenderName.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtSMTPSenderName.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtSMTPSenderName.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtSMTPSenderName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Undefiniert
+        Me.txtSMTPSenderName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtSMTPSenderName.ButtonTabStop = False
         Me.txtSMTPSenderName.ButtonToolTip = ""
-        Me.txtSMTPSenderName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CLB_Definierbar
+        Me.txtSMTPSenderName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtSMTPSenderName.ContextMenuInt = Nothing
         Me.txtSMTPSenderName.DisplayText = ""
         Me.txtSMTPSenderName.EingabeToolTip = ""
@@ -373,7 +373,7 @@ Partial Class ctlBatBase
         Me.txtSMTPSenderName.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtSMTPSenderName.TextColor = System.Drawing.Color.Black
         Me.txtSMTPSenderName.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtSMTPSenderName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtSMTPSenderName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtSMTPSenderName.Value = ""
         '
         'chkBZustand
@@ -432,10 +432,10 @@ Partial Class ctlBatBase
         Me.txtEMailBody.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtEMailBody.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtEMailBody.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtEMailBody.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Undefiniert
+        Me.txtEMailBody.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtEMailBody.ButtonTabStop = False
         Me.txtEMailBody.ButtonToolTip = ""
-        Me.txtEMailBody.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CLB_Definierbar
+        Me.txtEMailBody.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtEMailBody.ContextMenuInt = Nothing
         Me.txtEMailBody.DisplayText = ""
         Me.txtEMailBody.EingabeToolTip = ""
@@ -470,7 +470,7 @@ Partial Class ctlBatBase
         Me.txtEMailBody.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtEMailBody.TextColor = System.Drawing.Color.Black
         Me.txtEMailBody.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtEMailBody.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtEMailBody.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtEMailBody.Value = ""
         '
         'txtEMailBetreff
@@ -481,10 +481,10 @@ Partial Class ctlBatBase
         Me.txtEMailBetreff.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtEMailBetreff.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtEMailBetreff.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtEMailBetreff.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Undefiniert
+        Me.txtEMailBetreff.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtEMailBetreff.ButtonTabStop = False
         Me.txtEMailBetreff.ButtonToolTip = ""
-        Me.txtEMailBetreff.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CLB_Definierbar
+        Me.txtEMailBetreff.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtEMailBetreff.ContextMenuInt = Nothing
         Me.txtEMailBetreff.DisplayText = ""
         Me.txtEMailBetreff.EingabeToolTip = ""
@@ -519,7 +519,7 @@ Partial Class ctlBatBase
         Me.txtEMailBetreff.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtEMailBetreff.TextColor = System.Drawing.Color.Black
         Me.txtEMailBetreff.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtEMailBetreff.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtEMailBetreff.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtEMailBetreff.Value = ""
         '
         'txtAnschrift
@@ -530,10 +530,10 @@ Partial Class ctlBatBase
         Me.txtAnschrift.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnschrift.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnschrift.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnschrift.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Undefiniert
+        Me.txtAnschrift.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnschrift.ButtonTabStop = False
         Me.txtAnschrift.ButtonToolTip = ""
-        Me.txtAnschrift.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CLB_Definierbar
+        Me.txtAnschrift.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnschrift.ContextMenuInt = Nothing
         Me.txtAnschrift.DisplayText = ""
         Me.txtAnschrift.EingabeToolTip = ""
@@ -568,7 +568,7 @@ Partial Class ctlBatBase
         Me.txtAnschrift.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtAnschrift.TextColor = System.Drawing.Color.Black
         Me.txtAnschrift.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtAnschrift.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtAnschrift.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnschrift.Value = ""
         '
         'chkBQuartier

@@ -195,12 +195,12 @@ Partial Class ctlBirdBase
         Me.txtPfadEditor.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtPfadEditor.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtPfadEditor.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtPfadEditor.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Ellipsis
+        Me.txtPfadEditor.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtPfadEditor.ButtonImageUser = Nothing
         Me.txtPfadEditor.ButtonTabStop = False
         Me.txtPfadEditor.ButtonToolTip = ""
         Me.txtPfadEditor.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtPfadEditor.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.StartWith
+        Me.txtPfadEditor.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
         Me.txtPfadEditor.ContextMenuInt = Nothing
         Me.txtPfadEditor.DisplayMember = ""
         Me.txtPfadEditor.DisplayText = ""
@@ -247,7 +247,7 @@ Partial Class ctlBirdBase
         Me.txtPfadEditor.TextColor = System.Drawing.Color.Black
         Me.txtPfadEditor.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtPfadEditor.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtPfadEditor.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtPfadEditor.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtPfadEditor.Value = ""
         Me.txtPfadEditor.ValueMember = ""
         '
@@ -290,12 +290,12 @@ Partial Class ctlBirdBase
         Me.txtPfadImporte.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtPfadImporte.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtPfadImporte.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtPfadImporte.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Ellipsis
+        Me.txtPfadImporte.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtPfadImporte.ButtonImageUser = Nothing
         Me.txtPfadImporte.ButtonTabStop = False
         Me.txtPfadImporte.ButtonToolTip = ""
         Me.txtPfadImporte.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtPfadImporte.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.StartWith
+        Me.txtPfadImporte.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
         Me.txtPfadImporte.ContextMenuInt = Nothing
         Me.txtPfadImporte.DisplayMember = ""
         Me.txtPfadImporte.DisplayText = ""
@@ -342,7 +342,7 @@ Partial Class ctlBirdBase
         Me.txtPfadImporte.TextColor = System.Drawing.Color.Black
         Me.txtPfadImporte.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtPfadImporte.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtPfadImporte.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtPfadImporte.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtPfadImporte.Value = ""
         Me.txtPfadImporte.ValueMember = ""
         '
@@ -362,12 +362,12 @@ Partial Class ctlBirdBase
         Me.txtPfadBriefe.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtPfadBriefe.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtPfadBriefe.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtPfadBriefe.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Ellipsis
+        Me.txtPfadBriefe.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtPfadBriefe.ButtonImageUser = Nothing
         Me.txtPfadBriefe.ButtonTabStop = False
         Me.txtPfadBriefe.ButtonToolTip = ""
         Me.txtPfadBriefe.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtPfadBriefe.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.StartWith
+        Me.txtPfadBriefe.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
         Me.txtPfadBriefe.ContextMenuInt = Nothing
         Me.txtPfadBriefe.DisplayMember = ""
         Me.txtPfadBriefe.DisplayText = ""
@@ -414,7 +414,7 @@ Partial Class ctlBirdBase
         Me.txtPfadBriefe.TextColor = System.Drawing.Color.Black
         Me.txtPfadBriefe.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtPfadBriefe.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtPfadBriefe.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtPfadBriefe.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtPfadBriefe.Value = ""
         Me.txtPfadBriefe.ValueMember = ""
         '
@@ -457,12 +457,12 @@ Partial Class ctlBirdBase
         Me.txtPraefixWiederfundNotHome.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtPraefixWiederfundNotHome.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtPraefixWiederfundNotHome.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtPraefixWiederfundNotHome.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Ellipsis
+        Me.txtPraefixWiederfundNotHome.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtPraefixWiederfundNotHome.ButtonImageUser = Nothing
         Me.txtPraefixWiederfundNotHome.ButtonTabStop = False
         Me.txtPraefixWiederfundNotHome.ButtonToolTip = ""
         Me.txtPraefixWiederfundNotHome.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtPraefixWiederfundNotHome.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.StartWith
+        Me.txtPraefixWiederfundNotHome.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
         Me.txtPraefixWiederfundNotHome.ContextMenuInt = Nothing
         Me.txtPraefixWiederfundNotHome.DisplayMember = ""
         Me.txtPraefixWiederfundNotHome.DisplayText = ""
@@ -509,7 +509,7 @@ Partial Class ctlBirdBase
         Me.txtPraefixWiederfundNotHome.TextColor = System.Drawing.Color.Black
         Me.txtPraefixWiederfundNotHome.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtPraefixWiederfundNotHome.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtPraefixWiederfundNotHome.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtPraefixWiederfundNotHome.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtPraefixWiederfundNotHome.Value = ""
         Me.txtPraefixWiederfundNotHome.ValueMember = ""
         '
@@ -529,12 +529,12 @@ Partial Class ctlBirdBase
         Me.txtPraefixWiederfundHome.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtPraefixWiederfundHome.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtPraefixWiederfundHome.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtPraefixWiederfundHome.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Ellipsis
+        Me.txtPraefixWiederfundHome.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtPraefixWiederfundHome.ButtonImageUser = Nothing
         Me.txtPraefixWiederfundHome.ButtonTabStop = False
         Me.txtPraefixWiederfundHome.ButtonToolTip = ""
         Me.txtPraefixWiederfundHome.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtPraefixWiederfundHome.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.StartWith
+        Me.txtPraefixWiederfundHome.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
         Me.txtPraefixWiederfundHome.ContextMenuInt = Nothing
         Me.txtPraefixWiederfundHome.DisplayMember = ""
         Me.txtPraefixWiederfundHome.DisplayText = ""
@@ -581,7 +581,7 @@ Partial Class ctlBirdBase
         Me.txtPraefixWiederfundHome.TextColor = System.Drawing.Color.Black
         Me.txtPraefixWiederfundHome.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtPraefixWiederfundHome.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtPraefixWiederfundHome.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtPraefixWiederfundHome.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtPraefixWiederfundHome.Value = ""
         Me.txtPraefixWiederfundHome.ValueMember = ""
         '
@@ -601,12 +601,12 @@ Partial Class ctlBirdBase
         Me.txtPraefixBeringungNotHome.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtPraefixBeringungNotHome.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtPraefixBeringungNotHome.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtPraefixBeringungNotHome.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Ellipsis
+        Me.txtPraefixBeringungNotHome.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtPraefixBeringungNotHome.ButtonImageUser = Nothing
         Me.txtPraefixBeringungNotHome.ButtonTabStop = False
         Me.txtPraefixBeringungNotHome.ButtonToolTip = ""
         Me.txtPraefixBeringungNotHome.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtPraefixBeringungNotHome.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.StartWith
+        Me.txtPraefixBeringungNotHome.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
         Me.txtPraefixBeringungNotHome.ContextMenuInt = Nothing
         Me.txtPraefixBeringungNotHome.DisplayMember = ""
         Me.txtPraefixBeringungNotHome.DisplayText = ""
@@ -653,7 +653,7 @@ Partial Class ctlBirdBase
         Me.txtPraefixBeringungNotHome.TextColor = System.Drawing.Color.Black
         Me.txtPraefixBeringungNotHome.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtPraefixBeringungNotHome.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtPraefixBeringungNotHome.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtPraefixBeringungNotHome.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtPraefixBeringungNotHome.Value = ""
         Me.txtPraefixBeringungNotHome.ValueMember = ""
         '
@@ -681,12 +681,12 @@ Partial Class ctlBirdBase
         Me.txtPraefixBeringungHome.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtPraefixBeringungHome.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtPraefixBeringungHome.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtPraefixBeringungHome.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Ellipsis
+        Me.txtPraefixBeringungHome.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtPraefixBeringungHome.ButtonImageUser = Nothing
         Me.txtPraefixBeringungHome.ButtonTabStop = False
         Me.txtPraefixBeringungHome.ButtonToolTip = ""
         Me.txtPraefixBeringungHome.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtPraefixBeringungHome.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.StartWith
+        Me.txtPraefixBeringungHome.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
         Me.txtPraefixBeringungHome.ContextMenuInt = Nothing
         Me.txtPraefixBeringungHome.DisplayMember = ""
         Me.txtPraefixBeringungHome.DisplayText = ""
@@ -733,7 +733,7 @@ Partial Class ctlBirdBase
         Me.txtPraefixBeringungHome.TextColor = System.Drawing.Color.Black
         Me.txtPraefixBeringungHome.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtPraefixBeringungHome.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtPraefixBeringungHome.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtPraefixBeringungHome.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtPraefixBeringungHome.Value = ""
         Me.txtPraefixBeringungHome.ValueMember = ""
         '

@@ -164,14 +164,14 @@ Public Class ctlBirdBase
         Cancel = False
         ' The browser opens at the current folder; the ByRef arguments set up the dialog.
         sFileName = txtPfadBriefe.Value
-        DialogType = Eingabe.eDialogType.OpenFolderBrowser
+        DialogType = Eingabe.eDialogType.FolderBrowserDialog
         Title = "Verzeichnis wählen..."
     End Sub
 
     Private Sub txtPfadImporte_FileDialog(ByRef Cancel As Boolean, ByRef DialogType As Eingabe.eDialogType, ByRef Title As String, ByRef FileFilter As String, ByRef FilterIndex As Integer, ByRef sFileName As String, ByRef OverwritePromt As Boolean) Handles txtPfadImporte.FileDialog
         Cancel = False
         sFileName = txtPfadImporte.Value
-        DialogType = Eingabe.eDialogType.OpenFolderBrowser
+        DialogType = Eingabe.eDialogType.FolderBrowserDialog
         Title = "Verzeichnis wählen..."
     End Sub
 

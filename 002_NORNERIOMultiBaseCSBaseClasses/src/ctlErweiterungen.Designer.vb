@@ -133,12 +133,12 @@ Partial Class ctlErweiterungen
         Me.txtFFHLRTMaxArtenForCheckboxes.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtFFHLRTMaxArtenForCheckboxes.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtFFHLRTMaxArtenForCheckboxes.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtFFHLRTMaxArtenForCheckboxes.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.OberflaecheModule
+        Me.txtFFHLRTMaxArtenForCheckboxes.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtFFHLRTMaxArtenForCheckboxes.ButtonImageUser = Nothing
         Me.txtFFHLRTMaxArtenForCheckboxes.ButtonTabStop = False
         Me.txtFFHLRTMaxArtenForCheckboxes.ButtonToolTip = ""
         Me.txtFFHLRTMaxArtenForCheckboxes.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtFFHLRTMaxArtenForCheckboxes.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.None
+        Me.txtFFHLRTMaxArtenForCheckboxes.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtFFHLRTMaxArtenForCheckboxes.ContextMenuInt = Nothing
         Me.txtFFHLRTMaxArtenForCheckboxes.DisplayMember = ""
         Me.txtFFHLRTMaxArtenForCheckboxes.DisplayText = ""
@@ -185,7 +185,7 @@ Partial Class ctlErweiterungen
         Me.txtFFHLRTMaxArtenForCheckboxes.TextColor = System.Drawing.Color.Black
         Me.txtFFHLRTMaxArtenForCheckboxes.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtFFHLRTMaxArtenForCheckboxes.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtFFHLRTMaxArtenForCheckboxes.Type = NORNERIO.Standard.Controls.Eingabe.eType.Int
+        Me.txtFFHLRTMaxArtenForCheckboxes.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtFFHLRTMaxArtenForCheckboxes.Value = ""
         Me.txtFFHLRTMaxArtenForCheckboxes.ValueMember = ""
         '
@@ -311,12 +311,12 @@ Partial Class ctlErweiterungen
         Me.txtJahr.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtJahr.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtJahr.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.OberflaecheModule
+        Me.txtJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtJahr.ButtonImageUser = Nothing
         Me.txtJahr.ButtonTabStop = False
         Me.txtJahr.ButtonToolTip = ""
         Me.txtJahr.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.None
+        Me.txtJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtJahr.ContextMenuInt = Nothing
         Me.txtJahr.DisplayMember = ""
         Me.txtJahr.DisplayText = ""
@@ -364,7 +364,7 @@ Partial Class ctlErweiterungen
         Me.txtJahr.TextColor = System.Drawing.Color.Black
         Me.txtJahr.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtJahr.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.Int
+        Me.txtJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtJahr.Value = ""
         Me.txtJahr.ValueMember = ""
         '

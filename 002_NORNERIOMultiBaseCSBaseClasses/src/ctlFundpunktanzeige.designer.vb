@@ -203,10 +203,10 @@ Partial Class ctlFundpunktanzeige
         Me.cboColorZeitraum0.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboColorZeitraum0.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboColorZeitraum0.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboColorZeitraum0.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.keine
+        Me.cboColorZeitraum0.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboColorZeitraum0.ButtonTabStop = False
         Me.cboColorZeitraum0.ButtonToolTip = ""
-        Me.cboColorZeitraum0.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.keinVerhalten
+        Me.cboColorZeitraum0.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboColorZeitraum0.ContextMenuInt = Nothing
         Me.cboColorZeitraum0.DisplayText = ""
         Me.cboColorZeitraum0.EingabeToolTip = ""
@@ -241,7 +241,7 @@ Partial Class ctlFundpunktanzeige
         Me.cboColorZeitraum0.TextBackColor = System.Drawing.Color.White
         Me.cboColorZeitraum0.TextColor = System.Drawing.Color.Black
         Me.cboColorZeitraum0.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboColorZeitraum0.Type = NORNERIO.Standard.Controls.Eingabe.eType.clssCombo
+        Me.cboColorZeitraum0.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboColorZeitraum0.Value = ""
         Me.cboColorZeitraum0.Visible = False
         '
@@ -261,10 +261,10 @@ Partial Class ctlFundpunktanzeige
         Me.cboSizeZeitraum0.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboSizeZeitraum0.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboSizeZeitraum0.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboSizeZeitraum0.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.keine
+        Me.cboSizeZeitraum0.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboSizeZeitraum0.ButtonTabStop = False
         Me.cboSizeZeitraum0.ButtonToolTip = ""
-        Me.cboSizeZeitraum0.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.keinVerhalten
+        Me.cboSizeZeitraum0.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboSizeZeitraum0.ContextMenuInt = Nothing
         Me.cboSizeZeitraum0.DisplayText = ""
         Me.cboSizeZeitraum0.EingabeToolTip = ""
@@ -299,7 +299,7 @@ Partial Class ctlFundpunktanzeige
         Me.cboSizeZeitraum0.TextBackColor = System.Drawing.Color.White
         Me.cboSizeZeitraum0.TextColor = System.Drawing.Color.Black
         Me.cboSizeZeitraum0.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboSizeZeitraum0.Type = NORNERIO.Standard.Controls.Eingabe.eType.clssCombo
+        Me.cboSizeZeitraum0.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboSizeZeitraum0.Value = ""
         Me.cboSizeZeitraum0.Visible = False
         '
@@ -318,10 +318,10 @@ Partial Class ctlFundpunktanzeige
         Me.cboColorZeitraum4.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboColorZeitraum4.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboColorZeitraum4.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboColorZeitraum4.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.keine
+        Me.cboColorZeitraum4.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboColorZeitraum4.ButtonTabStop = False
         Me.cboColorZeitraum4.ButtonToolTip = ""
-        Me.cboColorZeitraum4.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.keinVerhalten
+        Me.cboColorZeitraum4.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboColorZeitraum4.ContextMenuInt = Nothing
         Me.cboColorZeitraum4.DisplayText = ""
         Me.cboColorZeitraum4.EingabeToolTip = ""
@@ -356,7 +356,7 @@ Partial Class ctlFundpunktanzeige
         Me.cboColorZeitraum4.TextBackColor = System.Drawing.Color.White
         Me.cboColorZeitraum4.TextColor = System.Drawing.Color.Black
         Me.cboColorZeitraum4.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboColorZeitraum4.Type = NORNERIO.Standard.Controls.Eingabe.eType.clssCombo
+        Me.cboColorZeitraum4.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboColorZeitraum4.Value = ""
         '
         'lblZeitraumEx4
@@ -374,10 +374,10 @@ Partial Class ctlFundpunktanzeige
         Me.cboSizeZeitraum4.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboSizeZeitraum4.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboSizeZeitraum4.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboSizeZeitraum4.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.keine
+        Me.cboSizeZeitraum4.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboSizeZeitraum4.ButtonTabStop = False
         Me.cboSizeZeitraum4.ButtonToolTip = ""
-        Me.cboSizeZeitraum4.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.keinVerhalten
+        Me.cboSizeZeitraum4.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboSizeZeitraum4.ContextMenuInt = Nothing
         Me.cboSizeZeitraum4.DisplayText = ""
         Me.cboSizeZeitraum4.EingabeToolTip = ""
@@ -412,7 +412,7 @@ Partial Class ctlFundpunktanzeige
         Me.cboSizeZeitraum4.TextBackColor = System.Drawing.Color.White
         Me.cboSizeZeitraum4.TextColor = System.Drawing.Color.Black
         Me.cboSizeZeitraum4.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboSizeZeitraum4.Type = NORNERIO.Standard.Controls.Eingabe.eType.clssCombo
+        Me.cboSizeZeitraum4.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboSizeZeitraum4.Value = ""
         '
         'chkVerlaufZeitraum3
@@ -430,10 +430,10 @@ Partial Class ctlFundpunktanzeige
         Me.cboColorZeitraum3.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboColorZeitraum3.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboColorZeitraum3.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboColorZeitraum3.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.keine
+        Me.cboColorZeitraum3.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboColorZeitraum3.ButtonTabStop = False
         Me.cboColorZeitraum3.ButtonToolTip = ""
-        Me.cboColorZeitraum3.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.keinVerhalten
+        Me.cboColorZeitraum3.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboColorZeitraum3.ContextMenuInt = Nothing
         Me.cboColorZeitraum3.DisplayText = ""
         Me.cboColorZeitraum3.EingabeToolTip = ""
@@ -468,7 +468,7 @@ Partial Class ctlFundpunktanzeige
         Me.cboColorZeitraum3.TextBackColor = System.Drawing.Color.White
         Me.cboColorZeitraum3.TextColor = System.Drawing.Color.Black
         Me.cboColorZeitraum3.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboColorZeitraum3.Type = NORNERIO.Standard.Controls.Eingabe.eType.clssCombo
+        Me.cboColorZeitraum3.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboColorZeitraum3.Value = ""
         '
         'lblZeitraumEx3
@@ -486,10 +486,10 @@ Partial Class ctlFundpunktanzeige
         Me.cboSizeZeitraum3.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboSizeZeitraum3.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboSizeZeitraum3.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboSizeZeitraum3.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.keine
+        Me.cboSizeZeitraum3.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboSizeZeitraum3.ButtonTabStop = False
         Me.cboSizeZeitraum3.ButtonToolTip = ""
-        Me.cboSizeZeitraum3.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.keinVerhalten
+        Me.cboSizeZeitraum3.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboSizeZeitraum3.ContextMenuInt = Nothing
         Me.cboSizeZeitraum3.DisplayText = ""
         Me.cboSizeZeitraum3.EingabeToolTip = ""
@@ -524,7 +524,7 @@ Partial Class ctlFundpunktanzeige
         Me.cboSizeZeitraum3.TextBackColor = System.Drawing.Color.White
         Me.cboSizeZeitraum3.TextColor = System.Drawing.Color.Black
         Me.cboSizeZeitraum3.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboSizeZeitraum3.Type = NORNERIO.Standard.Controls.Eingabe.eType.clssCombo
+        Me.cboSizeZeitraum3.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboSizeZeitraum3.Value = ""
         '
         'chkVerlaufZeitraum2
@@ -542,10 +542,10 @@ Partial Class ctlFundpunktanzeige
         Me.cboColorZeitraum2.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboColorZeitraum2.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboColorZeitraum2.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboColorZeitraum2.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.keine
+        Me.cboColorZeitraum2.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboColorZeitraum2.ButtonTabStop = False
         Me.cboColorZeitraum2.ButtonToolTip = ""
-        Me.cboColorZeitraum2.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.keinVerhalten
+        Me.cboColorZeitraum2.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboColorZeitraum2.ContextMenuInt = Nothing
         Me.cboColorZeitraum2.DisplayText = ""
         Me.cboColorZeitraum2.EingabeToolTip = ""
@@ -580,7 +580,7 @@ Partial Class ctlFundpunktanzeige
         Me.cboColorZeitraum2.TextBackColor = System.Drawing.Color.White
         Me.cboColorZeitraum2.TextColor = System.Drawing.Color.Black
         Me.cboColorZeitraum2.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboColorZeitraum2.Type = NORNERIO.Standard.Controls.Eingabe.eType.clssCombo
+        Me.cboColorZeitraum2.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboColorZeitraum2.Value = ""
         '
         'lblZeitraumEx2
@@ -598,10 +598,10 @@ Partial Class ctlFundpunktanzeige
         Me.cboSizeZeitraum2.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboSizeZeitraum2.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboSizeZeitraum2.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboSizeZeitraum2.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.keine
+        Me.cboSizeZeitraum2.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboSizeZeitraum2.ButtonTabStop = False
         Me.cboSizeZeitraum2.ButtonToolTip = ""
-        Me.cboSizeZeitraum2.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.keinVerhalten
+        Me.cboSizeZeitraum2.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboSizeZeitraum2.ContextMenuInt = Nothing
         Me.cboSizeZeitraum2.DisplayText = ""
         Me.cboSizeZeitraum2.EingabeToolTip = ""
@@ -636,7 +636,7 @@ Partial Class ctlFundpunktanzeige
         Me.cboSizeZeitraum2.TextBackColor = System.Drawing.Color.White
         Me.cboSizeZeitraum2.TextColor = System.Drawing.Color.Black
         Me.cboSizeZeitraum2.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboSizeZeitraum2.Type = NORNERIO.Standard.Controls.Eingabe.eType.clssCombo
+        Me.cboSizeZeitraum2.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboSizeZeitraum2.Value = ""
         '
         'chkVerlaufZeitraum1
@@ -663,10 +663,10 @@ Partial Class ctlFundpunktanzeige
         Me.cboColorZeitraum1.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboColorZeitraum1.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboColorZeitraum1.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboColorZeitraum1.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.keine
+        Me.cboColorZeitraum1.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboColorZeitraum1.ButtonTabStop = False
         Me.cboColorZeitraum1.ButtonToolTip = ""
-        Me.cboColorZeitraum1.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.keinVerhalten
+        Me.cboColorZeitraum1.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboColorZeitraum1.ContextMenuInt = Nothing
         Me.cboColorZeitraum1.DisplayText = ""
         Me.cboColorZeitraum1.EingabeToolTip = ""
@@ -701,7 +701,7 @@ Partial Class ctlFundpunktanzeige
         Me.cboColorZeitraum1.TextBackColor = System.Drawing.Color.White
         Me.cboColorZeitraum1.TextColor = System.Drawing.Color.Black
         Me.cboColorZeitraum1.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboColorZeitraum1.Type = NORNERIO.Standard.Controls.Eingabe.eType.clssCombo
+        Me.cboColorZeitraum1.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboColorZeitraum1.Value = ""
         '
         'lblZeitraumColor
@@ -728,10 +728,10 @@ Partial Class ctlFundpunktanzeige
         Me.cboSizeZeitraum1.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboSizeZeitraum1.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboSizeZeitraum1.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboSizeZeitraum1.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.keine
+        Me.cboSizeZeitraum1.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboSizeZeitraum1.ButtonTabStop = False
         Me.cboSizeZeitraum1.ButtonToolTip = ""
-        Me.cboSizeZeitraum1.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.keinVerhalten
+        Me.cboSizeZeitraum1.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboSizeZeitraum1.ContextMenuInt = Nothing
         Me.cboSizeZeitraum1.DisplayText = ""
         Me.cboSizeZeitraum1.EingabeToolTip = ""
@@ -766,7 +766,7 @@ Partial Class ctlFundpunktanzeige
         Me.cboSizeZeitraum1.TextBackColor = System.Drawing.Color.White
         Me.cboSizeZeitraum1.TextColor = System.Drawing.Color.Black
         Me.cboSizeZeitraum1.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboSizeZeitraum1.Type = NORNERIO.Standard.Controls.Eingabe.eType.clssCombo
+        Me.cboSizeZeitraum1.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboSizeZeitraum1.Value = ""
         '
         'lblZeitraumSize
@@ -815,10 +815,10 @@ Partial Class ctlFundpunktanzeige
         Me.cboColorDiagramm.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboColorDiagramm.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboColorDiagramm.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboColorDiagramm.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.keine
+        Me.cboColorDiagramm.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboColorDiagramm.ButtonTabStop = False
         Me.cboColorDiagramm.ButtonToolTip = ""
-        Me.cboColorDiagramm.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.keinVerhalten
+        Me.cboColorDiagramm.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboColorDiagramm.ContextMenuInt = Nothing
         Me.cboColorDiagramm.DisplayText = ""
         Me.cboColorDiagramm.EingabeToolTip = ""
@@ -853,7 +853,7 @@ Partial Class ctlFundpunktanzeige
         Me.cboColorDiagramm.TextBackColor = System.Drawing.Color.White
         Me.cboColorDiagramm.TextColor = System.Drawing.Color.Black
         Me.cboColorDiagramm.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboColorDiagramm.Type = NORNERIO.Standard.Controls.Eingabe.eType.clssCombo
+        Me.cboColorDiagramm.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboColorDiagramm.Value = ""
         '
         'txtZeitraum4
@@ -862,10 +862,10 @@ Partial Class ctlFundpunktanzeige
         Me.txtZeitraum4.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtZeitraum4.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtZeitraum4.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtZeitraum4.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.keine
+        Me.txtZeitraum4.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtZeitraum4.ButtonTabStop = False
         Me.txtZeitraum4.ButtonToolTip = ""
-        Me.txtZeitraum4.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.keinVerhalten
+        Me.txtZeitraum4.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtZeitraum4.ContextMenuInt = Nothing
         Me.txtZeitraum4.DisplayText = ""
         Me.txtZeitraum4.EingabeToolTip = ""
@@ -900,7 +900,7 @@ Partial Class ctlFundpunktanzeige
         Me.txtZeitraum4.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtZeitraum4.TextColor = System.Drawing.Color.Black
         Me.txtZeitraum4.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtZeitraum4.Type = NORNERIO.Standard.Controls.Eingabe.eType.clssInteger
+        Me.txtZeitraum4.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtZeitraum4.Value = ""
         '
         'txtZeitraum3
@@ -909,10 +909,10 @@ Partial Class ctlFundpunktanzeige
         Me.txtZeitraum3.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtZeitraum3.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtZeitraum3.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtZeitraum3.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.keine
+        Me.txtZeitraum3.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtZeitraum3.ButtonTabStop = False
         Me.txtZeitraum3.ButtonToolTip = ""
-        Me.txtZeitraum3.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.keinVerhalten
+        Me.txtZeitraum3.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtZeitraum3.ContextMenuInt = Nothing
         Me.txtZeitraum3.DisplayText = ""
         Me.txtZeitraum3.EingabeToolTip = ""
@@ -947,7 +947,7 @@ Partial Class ctlFundpunktanzeige
         Me.txtZeitraum3.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtZeitraum3.TextColor = System.Drawing.Color.Black
         Me.txtZeitraum3.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtZeitraum3.Type = NORNERIO.Standard.Controls.Eingabe.eType.clssInteger
+        Me.txtZeitraum3.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtZeitraum3.Value = ""
         '
         'txtZeitraum2
@@ -956,10 +956,10 @@ Partial Class ctlFundpunktanzeige
         Me.txtZeitraum2.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtZeitraum2.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtZeitraum2.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtZeitraum2.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.keine
+        Me.txtZeitraum2.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtZeitraum2.ButtonTabStop = False
         Me.txtZeitraum2.ButtonToolTip = ""
-        Me.txtZeitraum2.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.keinVerhalten
+        Me.txtZeitraum2.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtZeitraum2.ContextMenuInt = Nothing
         Me.txtZeitraum2.DisplayText = ""
         Me.txtZeitraum2.EingabeToolTip = ""
@@ -994,7 +994,7 @@ Partial Class ctlFundpunktanzeige
         Me.txtZeitraum2.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtZeitraum2.TextColor = System.Drawing.Color.Black
         Me.txtZeitraum2.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtZeitraum2.Type = NORNERIO.Standard.Controls.Eingabe.eType.clssInteger
+        Me.txtZeitraum2.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtZeitraum2.Value = ""
         '
         'txtZeitraum1
@@ -1003,10 +1003,10 @@ Partial Class ctlFundpunktanzeige
         Me.txtZeitraum1.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtZeitraum1.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtZeitraum1.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtZeitraum1.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.keine
+        Me.txtZeitraum1.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtZeitraum1.ButtonTabStop = False
         Me.txtZeitraum1.ButtonToolTip = ""
-        Me.txtZeitraum1.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.keinVerhalten
+        Me.txtZeitraum1.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtZeitraum1.ContextMenuInt = Nothing
         Me.txtZeitraum1.DisplayText = ""
         Me.txtZeitraum1.EingabeToolTip = ""
@@ -1042,7 +1042,7 @@ Partial Class ctlFundpunktanzeige
         Me.txtZeitraum1.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtZeitraum1.TextColor = System.Drawing.Color.Black
         Me.txtZeitraum1.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtZeitraum1.Type = NORNERIO.Standard.Controls.Eingabe.eType.clssInteger
+        Me.txtZeitraum1.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtZeitraum1.Value = ""
         '
         'lblZeitraum4
@@ -1110,10 +1110,10 @@ Partial Class ctlFundpunktanzeige
         Me.cboColor1.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboColor1.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboColor1.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboColor1.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.keine
+        Me.cboColor1.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboColor1.ButtonTabStop = False
         Me.cboColor1.ButtonToolTip = ""
-        Me.cboColor1.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.keinVerhalten
+        Me.cboColor1.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboColor1.ContextMenuInt = Nothing
         Me.cboColor1.DisplayText = ""
         Me.cboColor1.EingabeToolTip = ""
@@ -1147,7 +1147,7 @@ Partial Class ctlFundpunktanzeige
         Me.cboColor1.TextBackColor = System.Drawing.Color.White
         Me.cboColor1.TextColor = System.Drawing.Color.Black
         Me.cboColor1.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboColor1.Type = NORNERIO.Standard.Controls.Eingabe.eType.clssCombo
+        Me.cboColor1.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboColor1.Value = ""
         '
         'lbl1
@@ -1164,10 +1164,10 @@ Partial Class ctlFundpunktanzeige
         Me.cboSize1.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboSize1.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboSize1.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboSize1.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.keine
+        Me.cboSize1.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboSize1.ButtonTabStop = False
         Me.cboSize1.ButtonToolTip = ""
-        Me.cboSize1.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.keinVerhalten
+        Me.cboSize1.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboSize1.ContextMenuInt = Nothing
         Me.cboSize1.DisplayText = ""
         Me.cboSize1.EingabeToolTip = ""
@@ -1201,7 +1201,7 @@ Partial Class ctlFundpunktanzeige
         Me.cboSize1.TextBackColor = System.Drawing.Color.White
         Me.cboSize1.TextColor = System.Drawing.Color.Black
         Me.cboSize1.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboSize1.Type = NORNERIO.Standard.Controls.Eingabe.eType.clssCombo
+        Me.cboSize1.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboSize1.Value = ""
         '
         'chkVerlauf2
@@ -1218,10 +1218,10 @@ Partial Class ctlFundpunktanzeige
         Me.cboColor2.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboColor2.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboColor2.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboColor2.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.keine
+        Me.cboColor2.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboColor2.ButtonTabStop = False
         Me.cboColor2.ButtonToolTip = ""
-        Me.cboColor2.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.keinVerhalten
+        Me.cboColor2.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboColor2.ContextMenuInt = Nothing
         Me.cboColor2.DisplayText = ""
         Me.cboColor2.EingabeToolTip = ""
@@ -1255,7 +1255,7 @@ Partial Class ctlFundpunktanzeige
         Me.cboColor2.TextBackColor = System.Drawing.Color.White
         Me.cboColor2.TextColor = System.Drawing.Color.Black
         Me.cboColor2.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboColor2.Type = NORNERIO.Standard.Controls.Eingabe.eType.clssCombo
+        Me.cboColor2.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboColor2.Value = ""
         '
         'lbl2
@@ -1272,10 +1272,10 @@ Partial Class ctlFundpunktanzeige
         Me.cboSize2.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboSize2.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboSize2.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboSize2.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.keine
+        Me.cboSize2.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboSize2.ButtonTabStop = False
         Me.cboSize2.ButtonToolTip = ""
-        Me.cboSize2.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.keinVerhalten
+        Me.cboSize2.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboSize2.ContextMenuInt = Nothing
         Me.cboSize2.DisplayText = ""
         Me.cboSize2.EingabeToolTip = ""
@@ -1309,7 +1309,7 @@ Partial Class ctlFundpunktanzeige
         Me.cboSize2.TextBackColor = System.Drawing.Color.White
         Me.cboSize2.TextColor = System.Drawing.Color.Black
         Me.cboSize2.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboSize2.Type = NORNERIO.Standard.Controls.Eingabe.eType.clssCombo
+        Me.cboSize2.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboSize2.Value = ""
         '
         'chkVerlauf4
@@ -1326,10 +1326,10 @@ Partial Class ctlFundpunktanzeige
         Me.cboColor4.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboColor4.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboColor4.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboColor4.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.keine
+        Me.cboColor4.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboColor4.ButtonTabStop = False
         Me.cboColor4.ButtonToolTip = ""
-        Me.cboColor4.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.keinVerhalten
+        Me.cboColor4.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboColor4.ContextMenuInt = Nothing
         Me.cboColor4.DisplayText = ""
         Me.cboColor4.EingabeToolTip = ""
@@ -1363,7 +1363,7 @@ Partial Class ctlFundpunktanzeige
         Me.cboColor4.TextBackColor = System.Drawing.Color.White
         Me.cboColor4.TextColor = System.Drawing.Color.Black
         Me.cboColor4.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboColor4.Type = NORNERIO.Standard.Controls.Eingabe.eType.clssCombo
+        Me.cboColor4.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboColor4.Value = ""
         '
         'lbl4
@@ -1380,10 +1380,10 @@ Partial Class ctlFundpunktanzeige
         Me.cboSize4.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboSize4.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboSize4.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboSize4.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.keine
+        Me.cboSize4.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboSize4.ButtonTabStop = False
         Me.cboSize4.ButtonToolTip = ""
-        Me.cboSize4.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.keinVerhalten
+        Me.cboSize4.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboSize4.ContextMenuInt = Nothing
         Me.cboSize4.DisplayText = ""
         Me.cboSize4.EingabeToolTip = ""
@@ -1417,7 +1417,7 @@ Partial Class ctlFundpunktanzeige
         Me.cboSize4.TextBackColor = System.Drawing.Color.White
         Me.cboSize4.TextColor = System.Drawing.Color.Black
         Me.cboSize4.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboSize4.Type = NORNERIO.Standard.Controls.Eingabe.eType.clssCombo
+        Me.cboSize4.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboSize4.Value = ""
         '
         'chkVerlauf16
@@ -1435,10 +1435,10 @@ Partial Class ctlFundpunktanzeige
         Me.cboColor16.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboColor16.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboColor16.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboColor16.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.keine
+        Me.cboColor16.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboColor16.ButtonTabStop = False
         Me.cboColor16.ButtonToolTip = ""
-        Me.cboColor16.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.keinVerhalten
+        Me.cboColor16.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboColor16.ContextMenuInt = Nothing
         Me.cboColor16.DisplayText = ""
         Me.cboColor16.EingabeToolTip = ""
@@ -1473,7 +1473,7 @@ Partial Class ctlFundpunktanzeige
         Me.cboColor16.TextBackColor = System.Drawing.Color.White
         Me.cboColor16.TextColor = System.Drawing.Color.Black
         Me.cboColor16.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboColor16.Type = NORNERIO.Standard.Controls.Eingabe.eType.clssCombo
+        Me.cboColor16.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboColor16.Value = ""
         '
         'lbl16
@@ -1491,10 +1491,10 @@ Partial Class ctlFundpunktanzeige
         Me.cboSize16.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboSize16.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboSize16.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboSize16.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.keine
+        Me.cboSize16.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboSize16.ButtonTabStop = False
         Me.cboSize16.ButtonToolTip = ""
-        Me.cboSize16.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.keinVerhalten
+        Me.cboSize16.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboSize16.ContextMenuInt = Nothing
         Me.cboSize16.DisplayText = ""
         Me.cboSize16.EingabeToolTip = ""
@@ -1529,7 +1529,7 @@ Partial Class ctlFundpunktanzeige
         Me.cboSize16.TextBackColor = System.Drawing.Color.White
         Me.cboSize16.TextColor = System.Drawing.Color.Black
         Me.cboSize16.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboSize16.Type = NORNERIO.Standard.Controls.Eingabe.eType.clssCombo
+        Me.cboSize16.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboSize16.Value = ""
         '
         'chkVerlauf64
@@ -1547,10 +1547,10 @@ Partial Class ctlFundpunktanzeige
         Me.cboColor64.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboColor64.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboColor64.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboColor64.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.keine
+        Me.cboColor64.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboColor64.ButtonTabStop = False
         Me.cboColor64.ButtonToolTip = ""
-        Me.cboColor64.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.keinVerhalten
+        Me.cboColor64.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboColor64.ContextMenuInt = Nothing
         Me.cboColor64.DisplayText = ""
         Me.cboColor64.EingabeToolTip = ""
@@ -1585,7 +1585,7 @@ Partial Class ctlFundpunktanzeige
         Me.cboColor64.TextBackColor = System.Drawing.Color.White
         Me.cboColor64.TextColor = System.Drawing.Color.Black
         Me.cboColor64.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboColor64.Type = NORNERIO.Standard.Controls.Eingabe.eType.clssCombo
+        Me.cboColor64.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboColor64.Value = ""
         '
         'lbl64
@@ -1603,10 +1603,10 @@ Partial Class ctlFundpunktanzeige
         Me.cboSize64.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboSize64.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboSize64.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboSize64.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.keine
+        Me.cboSize64.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboSize64.ButtonTabStop = False
         Me.cboSize64.ButtonToolTip = ""
-        Me.cboSize64.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.keinVerhalten
+        Me.cboSize64.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboSize64.ContextMenuInt = Nothing
         Me.cboSize64.DisplayText = ""
         Me.cboSize64.EingabeToolTip = ""
@@ -1641,7 +1641,7 @@ Partial Class ctlFundpunktanzeige
         Me.cboSize64.TextBackColor = System.Drawing.Color.White
         Me.cboSize64.TextColor = System.Drawing.Color.Black
         Me.cboSize64.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboSize64.Type = NORNERIO.Standard.Controls.Eingabe.eType.clssCombo
+        Me.cboSize64.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboSize64.Value = ""
         '
         'chkVerlauf256
@@ -1659,10 +1659,10 @@ Partial Class ctlFundpunktanzeige
         Me.cboColor256.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboColor256.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboColor256.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboColor256.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.keine
+        Me.cboColor256.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboColor256.ButtonTabStop = False
         Me.cboColor256.ButtonToolTip = ""
-        Me.cboColor256.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.keinVerhalten
+        Me.cboColor256.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboColor256.ContextMenuInt = Nothing
         Me.cboColor256.DisplayText = ""
         Me.cboColor256.EingabeToolTip = ""
@@ -1697,7 +1697,7 @@ Partial Class ctlFundpunktanzeige
         Me.cboColor256.TextBackColor = System.Drawing.Color.White
         Me.cboColor256.TextColor = System.Drawing.Color.Black
         Me.cboColor256.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboColor256.Type = NORNERIO.Standard.Controls.Eingabe.eType.clssCombo
+        Me.cboColor256.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboColor256.Value = ""
         '
         'lbl256
@@ -1715,10 +1715,10 @@ Partial Class ctlFundpunktanzeige
         Me.cboSize256.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboSize256.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboSize256.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboSize256.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.keine
+        Me.cboSize256.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboSize256.ButtonTabStop = False
         Me.cboSize256.ButtonToolTip = ""
-        Me.cboSize256.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.keinVerhalten
+        Me.cboSize256.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboSize256.ContextMenuInt = Nothing
         Me.cboSize256.DisplayText = ""
         Me.cboSize256.EingabeToolTip = ""
@@ -1753,7 +1753,7 @@ Partial Class ctlFundpunktanzeige
         Me.cboSize256.TextBackColor = System.Drawing.Color.White
         Me.cboSize256.TextColor = System.Drawing.Color.Black
         Me.cboSize256.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboSize256.Type = NORNERIO.Standard.Controls.Eingabe.eType.clssCombo
+        Me.cboSize256.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboSize256.Value = ""
         '
         'chkVerlauf0
@@ -1778,10 +1778,10 @@ Partial Class ctlFundpunktanzeige
         Me.cboColor0.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboColor0.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboColor0.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboColor0.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.keine
+        Me.cboColor0.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboColor0.ButtonTabStop = False
         Me.cboColor0.ButtonToolTip = ""
-        Me.cboColor0.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.keinVerhalten
+        Me.cboColor0.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboColor0.ContextMenuInt = Nothing
         Me.cboColor0.DisplayText = ""
         Me.cboColor0.EingabeToolTip = ""
@@ -1815,7 +1815,7 @@ Partial Class ctlFundpunktanzeige
         Me.cboColor0.TextBackColor = System.Drawing.Color.White
         Me.cboColor0.TextColor = System.Drawing.Color.Black
         Me.cboColor0.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboColor0.Type = NORNERIO.Standard.Controls.Eingabe.eType.clssCombo
+        Me.cboColor0.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboColor0.Value = ""
         '
         'lblColor
@@ -1840,10 +1840,10 @@ Partial Class ctlFundpunktanzeige
         Me.cboSize0.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboSize0.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboSize0.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboSize0.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.keine
+        Me.cboSize0.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboSize0.ButtonTabStop = False
         Me.cboSize0.ButtonToolTip = ""
-        Me.cboSize0.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.keinVerhalten
+        Me.cboSize0.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboSize0.ContextMenuInt = Nothing
         Me.cboSize0.DisplayText = ""
         Me.cboSize0.EingabeToolTip = ""
@@ -1877,7 +1877,7 @@ Partial Class ctlFundpunktanzeige
         Me.cboSize0.TextBackColor = System.Drawing.Color.White
         Me.cboSize0.TextColor = System.Drawing.Color.Black
         Me.cboSize0.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboSize0.Type = NORNERIO.Standard.Controls.Eingabe.eType.clssCombo
+        Me.cboSize0.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboSize0.Value = ""
         '
         'lblSize
@@ -1908,10 +1908,10 @@ Partial Class ctlFundpunktanzeige
         Me.cboLineSize.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboLineSize.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboLineSize.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboLineSize.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.keine
+        Me.cboLineSize.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboLineSize.ButtonTabStop = False
         Me.cboLineSize.ButtonToolTip = ""
-        Me.cboLineSize.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.keinVerhalten
+        Me.cboLineSize.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboLineSize.ContextMenuInt = Nothing
         Me.cboLineSize.DisplayText = ""
         Me.cboLineSize.EingabeToolTip = ""
@@ -1945,7 +1945,7 @@ Partial Class ctlFundpunktanzeige
         Me.cboLineSize.TextBackColor = System.Drawing.Color.White
         Me.cboLineSize.TextColor = System.Drawing.Color.Black
         Me.cboLineSize.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboLineSize.Type = NORNERIO.Standard.Controls.Eingabe.eType.clssCombo
+        Me.cboLineSize.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboLineSize.Value = ""
         '
         'cboColorTKGitter
@@ -1954,10 +1954,10 @@ Partial Class ctlFundpunktanzeige
         Me.cboColorTKGitter.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboColorTKGitter.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboColorTKGitter.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboColorTKGitter.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.keine
+        Me.cboColorTKGitter.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboColorTKGitter.ButtonTabStop = False
         Me.cboColorTKGitter.ButtonToolTip = ""
-        Me.cboColorTKGitter.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.keinVerhalten
+        Me.cboColorTKGitter.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboColorTKGitter.ContextMenuInt = Nothing
         Me.cboColorTKGitter.DisplayText = ""
         Me.cboColorTKGitter.EingabeToolTip = ""
@@ -1991,7 +1991,7 @@ Partial Class ctlFundpunktanzeige
         Me.cboColorTKGitter.TextBackColor = System.Drawing.Color.White
         Me.cboColorTKGitter.TextColor = System.Drawing.Color.Black
         Me.cboColorTKGitter.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboColorTKGitter.Type = NORNERIO.Standard.Controls.Eingabe.eType.clssCombo
+        Me.cboColorTKGitter.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboColorTKGitter.Value = ""
         '
         'lblLineSize

@@ -160,12 +160,12 @@ Partial Class ctlFundpunktverortung
 		Me.txtMaxKachelCount.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
 		Me.txtMaxKachelCount.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
 		Me.txtMaxKachelCount.BackGroundColor = System.Drawing.Color.Empty
-		Me.txtMaxKachelCount.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Abort
+		Me.txtMaxKachelCount.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
 		Me.txtMaxKachelCount.ButtonImageUser = Nothing
 		Me.txtMaxKachelCount.ButtonTabStop = False
 		Me.txtMaxKachelCount.ButtonToolTip = ""
 		Me.txtMaxKachelCount.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-		Me.txtMaxKachelCount.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.WithoutCheck
+		Me.txtMaxKachelCount.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
 		Me.txtMaxKachelCount.ContextMenuInt = Nothing
 		Me.txtMaxKachelCount.DisplayMember = ""
 		Me.txtMaxKachelCount.DisplayText = ""
@@ -213,7 +213,7 @@ Partial Class ctlFundpunktverortung
 		Me.txtMaxKachelCount.TextColor = System.Drawing.Color.Black
 		Me.txtMaxKachelCount.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
 		Me.txtMaxKachelCount.TextReadOnlyColor = System.Drawing.Color.Gray
-		Me.txtMaxKachelCount.Type = NORNERIO.Standard.Controls.Eingabe.eType.OnlyLongs
+		Me.txtMaxKachelCount.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
 		Me.txtMaxKachelCount.Value = ""
 		Me.txtMaxKachelCount.ValueMember = ""
 		'
@@ -225,12 +225,12 @@ Partial Class ctlFundpunktverortung
 		Me.txtMaxKachelAge.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
 		Me.txtMaxKachelAge.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
 		Me.txtMaxKachelAge.BackGroundColor = System.Drawing.Color.Empty
-		Me.txtMaxKachelAge.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Abort
+		Me.txtMaxKachelAge.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
 		Me.txtMaxKachelAge.ButtonImageUser = Nothing
 		Me.txtMaxKachelAge.ButtonTabStop = False
 		Me.txtMaxKachelAge.ButtonToolTip = ""
 		Me.txtMaxKachelAge.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-		Me.txtMaxKachelAge.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.WithoutCheck
+		Me.txtMaxKachelAge.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
 		Me.txtMaxKachelAge.ContextMenuInt = Nothing
 		Me.txtMaxKachelAge.DisplayMember = ""
 		Me.txtMaxKachelAge.DisplayText = ""
@@ -278,7 +278,7 @@ Partial Class ctlFundpunktverortung
 		Me.txtMaxKachelAge.TextColor = System.Drawing.Color.Black
 		Me.txtMaxKachelAge.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
 		Me.txtMaxKachelAge.TextReadOnlyColor = System.Drawing.Color.Gray
-		Me.txtMaxKachelAge.Type = NORNERIO.Standard.Controls.Eingabe.eType.OnlyLongs
+		Me.txtMaxKachelAge.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
 		Me.txtMaxKachelAge.Value = ""
 		Me.txtMaxKachelAge.ValueMember = ""
 		'

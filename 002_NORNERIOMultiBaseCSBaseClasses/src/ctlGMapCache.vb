@@ -101,7 +101,7 @@ Public Class ctlGMapCache
             .LabelWidth = 100
             .IsLabelVisible = True
 
-            .Type = NORNERIO.Standard.Controls.Eingabe.eType.Alphanummerisch
+            .Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
             .AllowedChars = "0123456789-"
             .MaxLength = 5
 

@@ -157,12 +157,12 @@ Partial Class ctlOptions
         Me.cboBiotoptyp.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboBiotoptyp.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboBiotoptyp.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboBiotoptyp.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.NONE
+        Me.cboBiotoptyp.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboBiotoptyp.ButtonImageUser = Nothing
         Me.cboBiotoptyp.ButtonTabStop = False
         Me.cboBiotoptyp.ButtonToolTip = ""
         Me.cboBiotoptyp.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboBiotoptyp.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseClassProperties
+        Me.cboBiotoptyp.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboBiotoptyp.ContextMenuInt = Nothing
         Me.cboBiotoptyp.DisplayMember = ""
         Me.cboBiotoptyp.DisplayText = ""
@@ -210,7 +210,7 @@ Partial Class ctlOptions
         Me.cboBiotoptyp.TextColor = System.Drawing.Color.Black
         Me.cboBiotoptyp.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboBiotoptyp.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.cboBiotoptyp.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.cboBiotoptyp.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboBiotoptyp.Value = ""
         Me.cboBiotoptyp.ValueMember = ""
         '
@@ -269,12 +269,12 @@ Partial Class ctlOptions
         Me.cboArtenTypMin.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboArtenTypMin.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboArtenTypMin.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboArtenTypMin.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.NONE
+        Me.cboArtenTypMin.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboArtenTypMin.ButtonImageUser = Nothing
         Me.cboArtenTypMin.ButtonTabStop = False
         Me.cboArtenTypMin.ButtonToolTip = ""
         Me.cboArtenTypMin.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboArtenTypMin.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseClassProperties
+        Me.cboArtenTypMin.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboArtenTypMin.ContextMenuInt = Nothing
         Me.cboArtenTypMin.DisplayMember = ""
         Me.cboArtenTypMin.DisplayText = ""
@@ -321,7 +321,7 @@ Partial Class ctlOptions
         Me.cboArtenTypMin.TextColor = System.Drawing.Color.Black
         Me.cboArtenTypMin.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboArtenTypMin.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.cboArtenTypMin.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.cboArtenTypMin.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboArtenTypMin.Value = ""
         Me.cboArtenTypMin.ValueMember = ""
         '
@@ -341,12 +341,12 @@ Partial Class ctlOptions
         Me.cboArtenTypMax.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboArtenTypMax.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboArtenTypMax.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboArtenTypMax.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.NONE
+        Me.cboArtenTypMax.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboArtenTypMax.ButtonImageUser = Nothing
         Me.cboArtenTypMax.ButtonTabStop = False
         Me.cboArtenTypMax.ButtonToolTip = ""
         Me.cboArtenTypMax.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboArtenTypMax.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseClassProperties
+        Me.cboArtenTypMax.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboArtenTypMax.ContextMenuInt = Nothing
         Me.cboArtenTypMax.DisplayMember = ""
         Me.cboArtenTypMax.DisplayText = ""
@@ -393,7 +393,7 @@ Partial Class ctlOptions
         Me.cboArtenTypMax.TextColor = System.Drawing.Color.Black
         Me.cboArtenTypMax.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboArtenTypMax.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.cboArtenTypMax.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.cboArtenTypMax.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboArtenTypMax.Value = ""
         Me.cboArtenTypMax.ValueMember = ""
         '
@@ -460,12 +460,12 @@ Partial Class ctlOptions
         Me.cboAnzeigeArtenauswahl.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboAnzeigeArtenauswahl.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboAnzeigeArtenauswahl.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboAnzeigeArtenauswahl.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.NONE
+        Me.cboAnzeigeArtenauswahl.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboAnzeigeArtenauswahl.ButtonImageUser = Nothing
         Me.cboAnzeigeArtenauswahl.ButtonTabStop = False
         Me.cboAnzeigeArtenauswahl.ButtonToolTip = ""
         Me.cboAnzeigeArtenauswahl.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboAnzeigeArtenauswahl.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseClassProperties
+        Me.cboAnzeigeArtenauswahl.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboAnzeigeArtenauswahl.ContextMenuInt = Nothing
         Me.cboAnzeigeArtenauswahl.DisplayMember = ""
         Me.cboAnzeigeArtenauswahl.DisplayText = ""
@@ -513,7 +513,7 @@ Partial Class ctlOptions
         Me.cboAnzeigeArtenauswahl.TextColor = System.Drawing.Color.Black
         Me.cboAnzeigeArtenauswahl.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboAnzeigeArtenauswahl.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboAnzeigeArtenauswahl.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.cboAnzeigeArtenauswahl.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboAnzeigeArtenauswahl.Value = ""
         Me.cboAnzeigeArtenauswahl.ValueMember = ""
         '
@@ -549,12 +549,12 @@ Partial Class ctlOptions
         Me.txtDeleteRows.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtDeleteRows.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtDeleteRows.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtDeleteRows.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.NONE
+        Me.txtDeleteRows.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtDeleteRows.ButtonImageUser = Nothing
         Me.txtDeleteRows.ButtonTabStop = False
         Me.txtDeleteRows.ButtonToolTip = ""
         Me.txtDeleteRows.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtDeleteRows.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseClassProperties
+        Me.txtDeleteRows.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtDeleteRows.ContextMenuInt = Nothing
         Me.txtDeleteRows.DisplayMember = ""
         Me.txtDeleteRows.DisplayText = ""
@@ -601,7 +601,7 @@ Partial Class ctlOptions
         Me.txtDeleteRows.TextColor = System.Drawing.Color.Black
         Me.txtDeleteRows.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtDeleteRows.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtDeleteRows.Type = NORNERIO.Standard.Controls.Eingabe.eType.StandardText
+        Me.txtDeleteRows.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtDeleteRows.Value = ""
         Me.txtDeleteRows.ValueMember = ""
         '
@@ -671,12 +671,12 @@ Partial Class ctlOptions
         Me.txtWorkerItemsSplitterCount.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtWorkerItemsSplitterCount.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtWorkerItemsSplitterCount.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtWorkerItemsSplitterCount.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.NONE
+        Me.txtWorkerItemsSplitterCount.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtWorkerItemsSplitterCount.ButtonImageUser = Nothing
         Me.txtWorkerItemsSplitterCount.ButtonTabStop = False
         Me.txtWorkerItemsSplitterCount.ButtonToolTip = ""
         Me.txtWorkerItemsSplitterCount.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtWorkerItemsSplitterCount.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseClassProperties
+        Me.txtWorkerItemsSplitterCount.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtWorkerItemsSplitterCount.ContextMenuInt = Nothing
         Me.txtWorkerItemsSplitterCount.DisplayMember = ""
         Me.txtWorkerItemsSplitterCount.DisplayText = ""
@@ -723,7 +723,7 @@ Partial Class ctlOptions
         Me.txtWorkerItemsSplitterCount.TextColor = System.Drawing.Color.Black
         Me.txtWorkerItemsSplitterCount.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtWorkerItemsSplitterCount.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtWorkerItemsSplitterCount.Type = NORNERIO.Standard.Controls.Eingabe.eType.StandardText
+        Me.txtWorkerItemsSplitterCount.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtWorkerItemsSplitterCount.Value = ""
         Me.txtWorkerItemsSplitterCount.ValueMember = ""
         '

@@ -42,12 +42,12 @@ Partial Class ctlRefListPflege
         Me.txtReferenzdatenbankConnectionString.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtReferenzdatenbankConnectionString.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtReferenzdatenbankConnectionString.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtReferenzdatenbankConnectionString.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Neutral
+        Me.txtReferenzdatenbankConnectionString.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtReferenzdatenbankConnectionString.ButtonImageUser = Nothing
         Me.txtReferenzdatenbankConnectionString.ButtonTabStop = False
         Me.txtReferenzdatenbankConnectionString.ButtonToolTip = ""
         Me.txtReferenzdatenbankConnectionString.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtReferenzdatenbankConnectionString.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Default
+        Me.txtReferenzdatenbankConnectionString.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtReferenzdatenbankConnectionString.ContextMenuInt = Nothing
         Me.txtReferenzdatenbankConnectionString.DisplayMember = ""
         Me.txtReferenzdatenbankConnectionString.DisplayText = ""
@@ -95,7 +95,7 @@ Partial Class ctlRefListPflege
         Me.txtReferenzdatenbankConnectionString.TextColor = System.Drawing.Color.Black
         Me.txtReferenzdatenbankConnectionString.TextReadOnlyBackColor = System.Drawing.Color.White
         Me.txtReferenzdatenbankConnectionString.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtReferenzdatenbankConnectionString.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtReferenzdatenbankConnectionString.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtReferenzdatenbankConnectionString.Value = ""
         Me.txtReferenzdatenbankConnectionString.ValueMember = ""
         '

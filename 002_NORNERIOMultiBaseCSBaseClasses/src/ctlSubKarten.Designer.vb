@@ -45,7 +45,7 @@ Partial Class ctlSubKarten
         txtKartenparameter.ButtonTabStop = False
         txtKartenparameter.ButtonToolTip = ""
         txtKartenparameter.CharacterCasing = CharacterCasing.Normal
-        txtKartenparameter.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.None
+        txtKartenparameter.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         txtKartenparameter.ContextMenuInt = Nothing
         txtKartenparameter.DisplayMember = ""
         txtKartenparameter.DisplayText = ""
@@ -93,7 +93,7 @@ Partial Class ctlSubKarten
         txtKartenparameter.TextColor = Color.Black
         txtKartenparameter.TextReadOnlyBackColor = Color.FromArgb(248, 248, 248)
         txtKartenparameter.TextReadOnlyColor = Color.Gray
-        txtKartenparameter.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        txtKartenparameter.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         txtKartenparameter.Value = ""
         txtKartenparameter.ValueMember = ""
         ' 
@@ -110,7 +110,7 @@ Partial Class ctlSubKarten
         cboSpeicheroption.ButtonTabStop = False
         cboSpeicheroption.ButtonToolTip = ""
         cboSpeicheroption.CharacterCasing = CharacterCasing.Normal
-        cboSpeicheroption.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.None
+        cboSpeicheroption.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         cboSpeicheroption.ContextMenuInt = Nothing
         cboSpeicheroption.DisplayMember = ""
         cboSpeicheroption.DisplayText = ""
@@ -158,7 +158,7 @@ Partial Class ctlSubKarten
         cboSpeicheroption.TextColor = Color.Black
         cboSpeicheroption.TextReadOnlyBackColor = Color.FromArgb(248, 248, 248)
         cboSpeicheroption.TextReadOnlyColor = Color.Gray
-        cboSpeicheroption.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        cboSpeicheroption.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         cboSpeicheroption.Value = ""
         cboSpeicheroption.ValueMember = ""
         ' 
@@ -175,7 +175,7 @@ Partial Class ctlSubKarten
         txtKartenverzeichnis.ButtonTabStop = False
         txtKartenverzeichnis.ButtonToolTip = ""
         txtKartenverzeichnis.CharacterCasing = CharacterCasing.Normal
-        txtKartenverzeichnis.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.None
+        txtKartenverzeichnis.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         txtKartenverzeichnis.ContextMenuInt = Nothing
         txtKartenverzeichnis.DisplayMember = ""
         txtKartenverzeichnis.DisplayText = ""
@@ -223,7 +223,7 @@ Partial Class ctlSubKarten
         txtKartenverzeichnis.TextColor = Color.Black
         txtKartenverzeichnis.TextReadOnlyBackColor = Color.FromArgb(248, 248, 248)
         txtKartenverzeichnis.TextReadOnlyColor = Color.Gray
-        txtKartenverzeichnis.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        txtKartenverzeichnis.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         txtKartenverzeichnis.Value = ""
         txtKartenverzeichnis.ValueMember = ""
         ' 

@@ -112,7 +112,7 @@ Public Class ctlSubKarten
         Cancel = False
         ' Opens the picker at the folder that is currently entered.
         FileName = txtKartenverzeichnis.Value
-        DialogType = Eingabe.eDialogType.OpenDirectory
+        DialogType = Eingabe.eDialogType.FolderBrowserDialog
         Title = "Karten-Verzeichnis wählen..."
 
     End Sub
@@ -121,7 +121,7 @@ Public Class ctlSubKarten
 
         Cancel = False
         FileName = txtKartenparameter.Value
-        DialogType = Eingabe.eDialogType.Open
+        DialogType = Eingabe.eDialogType.OpenFileDialog
         Title = "Karten-Parameter-Datei wählen..."
         FileFilter = "XML-Dateien (*.xml)|*.xml"
         FilterIndex = 1

@@ -50,12 +50,12 @@ Partial Class ctlUserAccount
         Me.txtUsername.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtUsername.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtUsername.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtUsername.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.OpenFolder_16x16
+        Me.txtUsername.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtUsername.ButtonImageUser = Nothing
         Me.txtUsername.ButtonTabStop = False
         Me.txtUsername.ButtonToolTip = ""
         Me.txtUsername.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtUsername.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.AutoCorrection
+        Me.txtUsername.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
         Me.txtUsername.ContextMenuInt = Nothing
         Me.txtUsername.DisplayMember = ""
         Me.txtUsername.DisplayText = ""
@@ -102,7 +102,7 @@ Partial Class ctlUserAccount
         Me.txtUsername.TextColor = System.Drawing.Color.Black
         Me.txtUsername.TextReadOnlyBackColor = System.Drawing.Color.White
         Me.txtUsername.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtUsername.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtUsername.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtUsername.Value = ""
         Me.txtUsername.ValueMember = ""
         '
@@ -123,12 +123,12 @@ Partial Class ctlUserAccount
         Me.txtStatus.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtStatus.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtStatus.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtStatus.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.OpenFolder_16x16
+        Me.txtStatus.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtStatus.ButtonImageUser = Nothing
         Me.txtStatus.ButtonTabStop = False
         Me.txtStatus.ButtonToolTip = ""
         Me.txtStatus.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtStatus.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.AutoCorrection
+        Me.txtStatus.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
         Me.txtStatus.ContextMenuInt = Nothing
         Me.txtStatus.DisplayMember = ""
         Me.txtStatus.DisplayText = ""
@@ -175,7 +175,7 @@ Partial Class ctlUserAccount
         Me.txtStatus.TextColor = System.Drawing.Color.Black
         Me.txtStatus.TextReadOnlyBackColor = System.Drawing.Color.White
         Me.txtStatus.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtStatus.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtStatus.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtStatus.Value = ""
         Me.txtStatus.ValueMember = ""
         '

@@ -86,12 +86,12 @@ Partial Class frmFFHEditMapType
         Me.cboMapType.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboMapType.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboMapType.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboMapType.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.kein
+        Me.cboMapType.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboMapType.ButtonImageUser = Nothing
         Me.cboMapType.ButtonTabStop = False
         Me.cboMapType.ButtonToolTip = ""
         Me.cboMapType.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboMapType.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.NotAllowed
+        Me.cboMapType.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboMapType.ContextMenuInt = Nothing
         Me.cboMapType.DisplayMember = ""
         Me.cboMapType.DisplayText = ""
@@ -138,7 +138,7 @@ Partial Class frmFFHEditMapType
         Me.cboMapType.TextColor = System.Drawing.Color.Black
         Me.cboMapType.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboMapType.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboMapType.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.cboMapType.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboMapType.Value = ""
         Me.cboMapType.ValueMember = ""
         '
@@ -150,12 +150,12 @@ Partial Class frmFFHEditMapType
         Me.cboMapMode.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboMapMode.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboMapMode.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboMapMode.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.kein
+        Me.cboMapMode.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboMapMode.ButtonImageUser = Nothing
         Me.cboMapMode.ButtonTabStop = False
         Me.cboMapMode.ButtonToolTip = ""
         Me.cboMapMode.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboMapMode.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.NotAllowed
+        Me.cboMapMode.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboMapMode.ContextMenuInt = Nothing
         Me.cboMapMode.DisplayMember = ""
         Me.cboMapMode.DisplayText = ""
@@ -202,7 +202,7 @@ Partial Class frmFFHEditMapType
         Me.cboMapMode.TextColor = System.Drawing.Color.Black
         Me.cboMapMode.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboMapMode.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboMapMode.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.cboMapMode.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboMapMode.Value = ""
         Me.cboMapMode.ValueMember = ""
         '

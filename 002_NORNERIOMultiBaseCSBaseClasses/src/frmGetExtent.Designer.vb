@@ -55,12 +55,12 @@ Partial Class frmGetExtent
         Me.txtyMaxWGS84.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtyMaxWGS84.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtyMaxWGS84.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtyMaxWGS84.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Lookup
+        Me.txtyMaxWGS84.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtyMaxWGS84.ButtonImageUser = Nothing
         Me.txtyMaxWGS84.ButtonTabStop = False
         Me.txtyMaxWGS84.ButtonToolTip = ""
         Me.txtyMaxWGS84.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtyMaxWGS84.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Ankreuzfelder
+        Me.txtyMaxWGS84.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtyMaxWGS84.ContextMenuInt = Nothing
         Me.txtyMaxWGS84.DisplayMember = ""
         Me.txtyMaxWGS84.DisplayText = ""
@@ -107,7 +107,7 @@ Partial Class frmGetExtent
         Me.txtyMaxWGS84.TextColor = System.Drawing.Color.Black
         Me.txtyMaxWGS84.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtyMaxWGS84.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtyMaxWGS84.Type = NORNERIO.Standard.Controls.Eingabe.eType.Zeit
+        Me.txtyMaxWGS84.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtyMaxWGS84.Value = ""
         Me.txtyMaxWGS84.ValueMember = ""
         '
@@ -119,12 +119,12 @@ Partial Class frmGetExtent
         Me.txtxMaxWGS84.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtxMaxWGS84.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtxMaxWGS84.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtxMaxWGS84.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Lookup
+        Me.txtxMaxWGS84.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtxMaxWGS84.ButtonImageUser = Nothing
         Me.txtxMaxWGS84.ButtonTabStop = False
         Me.txtxMaxWGS84.ButtonToolTip = ""
         Me.txtxMaxWGS84.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtxMaxWGS84.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Ankreuzfelder
+        Me.txtxMaxWGS84.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtxMaxWGS84.ContextMenuInt = Nothing
         Me.txtxMaxWGS84.DisplayMember = ""
         Me.txtxMaxWGS84.DisplayText = ""
@@ -171,7 +171,7 @@ Partial Class frmGetExtent
         Me.txtxMaxWGS84.TextColor = System.Drawing.Color.Black
         Me.txtxMaxWGS84.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtxMaxWGS84.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtxMaxWGS84.Type = NORNERIO.Standard.Controls.Eingabe.eType.Zeit
+        Me.txtxMaxWGS84.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtxMaxWGS84.Value = ""
         Me.txtxMaxWGS84.ValueMember = ""
         '
@@ -183,12 +183,12 @@ Partial Class frmGetExtent
         Me.txtyMinWGS84.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtyMinWGS84.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtyMinWGS84.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtyMinWGS84.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Lookup
+        Me.txtyMinWGS84.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtyMinWGS84.ButtonImageUser = Nothing
         Me.txtyMinWGS84.ButtonTabStop = False
         Me.txtyMinWGS84.ButtonToolTip = ""
         Me.txtyMinWGS84.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtyMinWGS84.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Ankreuzfelder
+        Me.txtyMinWGS84.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtyMinWGS84.ContextMenuInt = Nothing
         Me.txtyMinWGS84.DisplayMember = ""
         Me.txtyMinWGS84.DisplayText = ""
@@ -235,7 +235,7 @@ Partial Class frmGetExtent
         Me.txtyMinWGS84.TextColor = System.Drawing.Color.Black
         Me.txtyMinWGS84.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtyMinWGS84.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtyMinWGS84.Type = NORNERIO.Standard.Controls.Eingabe.eType.Zeit
+        Me.txtyMinWGS84.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtyMinWGS84.Value = ""
         Me.txtyMinWGS84.ValueMember = ""
         '
@@ -247,12 +247,12 @@ Partial Class frmGetExtent
         Me.txtxMinWGS84.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtxMinWGS84.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtxMinWGS84.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtxMinWGS84.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Lookup
+        Me.txtxMinWGS84.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtxMinWGS84.ButtonImageUser = Nothing
         Me.txtxMinWGS84.ButtonTabStop = False
         Me.txtxMinWGS84.ButtonToolTip = ""
         Me.txtxMinWGS84.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtxMinWGS84.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Ankreuzfelder
+        Me.txtxMinWGS84.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtxMinWGS84.ContextMenuInt = Nothing
         Me.txtxMinWGS84.DisplayMember = ""
         Me.txtxMinWGS84.DisplayText = ""
@@ -299,7 +299,7 @@ Partial Class frmGetExtent
         Me.txtxMinWGS84.TextColor = System.Drawing.Color.Black
         Me.txtxMinWGS84.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtxMinWGS84.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtxMinWGS84.Type = NORNERIO.Standard.Controls.Eingabe.eType.Zeit
+        Me.txtxMinWGS84.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtxMinWGS84.Value = ""
         Me.txtxMinWGS84.ValueMember = ""
         '

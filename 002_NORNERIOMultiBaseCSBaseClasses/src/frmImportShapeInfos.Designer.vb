@@ -63,11 +63,11 @@ Partial Class frmImportShapeInfos
         Me.txtDetailFieldName.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtDetailFieldName.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtDetailFieldName.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtDetailFieldName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Kalender
+        Me.txtDetailFieldName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtDetailFieldName.ButtonTabStop = False
         Me.txtDetailFieldName.ButtonToolTip = ""
         Me.txtDetailFieldName.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtDetailFieldName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Simple
+        Me.txtDetailFieldName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtDetailFieldName.ContextMenuInt = Nothing
         Me.txtDetailFieldName.DisplayMember = ""
         Me.txtDetailFieldName.DisplayText = ""
@@ -109,7 +109,7 @@ Partial Class frmImportShapeInfos
         Me.txtDetailFieldName.TextColor = System.Drawing.Color.Black
         Me.txtDetailFieldName.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtDetailFieldName.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtDetailFieldName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Standard
+        Me.txtDetailFieldName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtDetailFieldName.Value = ""
         Me.txtDetailFieldName.ValueMember = ""
         '
@@ -121,11 +121,11 @@ Partial Class frmImportShapeInfos
         Me.txtDataBaseFilter.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtDataBaseFilter.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtDataBaseFilter.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtDataBaseFilter.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Kalender
+        Me.txtDataBaseFilter.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtDataBaseFilter.ButtonTabStop = False
         Me.txtDataBaseFilter.ButtonToolTip = ""
         Me.txtDataBaseFilter.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtDataBaseFilter.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Simple
+        Me.txtDataBaseFilter.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtDataBaseFilter.ContextMenuInt = Nothing
         Me.txtDataBaseFilter.DisplayMember = ""
         Me.txtDataBaseFilter.DisplayText = ""
@@ -167,7 +167,7 @@ Partial Class frmImportShapeInfos
         Me.txtDataBaseFilter.TextColor = System.Drawing.Color.Black
         Me.txtDataBaseFilter.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtDataBaseFilter.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtDataBaseFilter.Type = NORNERIO.Standard.Controls.Eingabe.eType.Standard
+        Me.txtDataBaseFilter.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtDataBaseFilter.Value = ""
         Me.txtDataBaseFilter.ValueMember = ""
         '
@@ -179,11 +179,11 @@ Partial Class frmImportShapeInfos
         Me.txtPraefix.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtPraefix.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtPraefix.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtPraefix.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Kalender
+        Me.txtPraefix.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtPraefix.ButtonTabStop = False
         Me.txtPraefix.ButtonToolTip = ""
         Me.txtPraefix.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtPraefix.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Simple
+        Me.txtPraefix.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtPraefix.ContextMenuInt = Nothing
         Me.txtPraefix.DisplayMember = ""
         Me.txtPraefix.DisplayText = ""
@@ -225,7 +225,7 @@ Partial Class frmImportShapeInfos
         Me.txtPraefix.TextColor = System.Drawing.Color.Black
         Me.txtPraefix.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtPraefix.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtPraefix.Type = NORNERIO.Standard.Controls.Eingabe.eType.Standard
+        Me.txtPraefix.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtPraefix.Value = ""
         Me.txtPraefix.ValueMember = ""
         '
@@ -245,11 +245,11 @@ Partial Class frmImportShapeInfos
         Me.txtDataBaseField.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtDataBaseField.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtDataBaseField.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtDataBaseField.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Kalender
+        Me.txtDataBaseField.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtDataBaseField.ButtonTabStop = False
         Me.txtDataBaseField.ButtonToolTip = ""
         Me.txtDataBaseField.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtDataBaseField.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Simple
+        Me.txtDataBaseField.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtDataBaseField.ContextMenuInt = Nothing
         Me.txtDataBaseField.DisplayMember = ""
         Me.txtDataBaseField.DisplayText = ""
@@ -291,7 +291,7 @@ Partial Class frmImportShapeInfos
         Me.txtDataBaseField.TextColor = System.Drawing.Color.Black
         Me.txtDataBaseField.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtDataBaseField.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtDataBaseField.Type = NORNERIO.Standard.Controls.Eingabe.eType.[Integer]
+        Me.txtDataBaseField.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtDataBaseField.Value = ""
         Me.txtDataBaseField.ValueMember = ""
         '
@@ -300,7 +300,7 @@ Partial Class frmImportShapeInfos
         Me.cboEPSGShape.AllowedSystems = ""
         Me.cboEPSGShape.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.cboEPSGShape.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.None
+        Me.cboEPSGShape.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Unbekannt
         Me.cboEPSGShape.IsLabelBold = False
         Me.cboEPSGShape.IsLabelVisible = True
         Me.cboEPSGShape.Label = "Referenzsystem"
@@ -320,11 +320,11 @@ Partial Class frmImportShapeInfos
         Me.txtShapeField.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtShapeField.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtShapeField.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtShapeField.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Kalender
+        Me.txtShapeField.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtShapeField.ButtonTabStop = False
         Me.txtShapeField.ButtonToolTip = ""
         Me.txtShapeField.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtShapeField.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Simple
+        Me.txtShapeField.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtShapeField.ContextMenuInt = Nothing
         Me.txtShapeField.DisplayMember = ""
         Me.txtShapeField.DisplayText = ""
@@ -366,7 +366,7 @@ Partial Class frmImportShapeInfos
         Me.txtShapeField.TextColor = System.Drawing.Color.Black
         Me.txtShapeField.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtShapeField.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtShapeField.Type = NORNERIO.Standard.Controls.Eingabe.eType.[Integer]
+        Me.txtShapeField.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtShapeField.Value = ""
         Me.txtShapeField.ValueMember = ""
         '
@@ -378,11 +378,11 @@ Partial Class frmImportShapeInfos
         Me.txtShapeFile.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtShapeFile.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtShapeFile.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtShapeFile.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Kalender
+        Me.txtShapeFile.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtShapeFile.ButtonTabStop = False
         Me.txtShapeFile.ButtonToolTip = "Shape Datei öffnen ..."
         Me.txtShapeFile.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtShapeFile.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Simple
+        Me.txtShapeFile.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtShapeFile.ContextMenuInt = Nothing
         Me.txtShapeFile.DisplayMember = ""
         Me.txtShapeFile.DisplayText = ""
@@ -424,7 +424,7 @@ Partial Class frmImportShapeInfos
         Me.txtShapeFile.TextColor = System.Drawing.Color.Black
         Me.txtShapeFile.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtShapeFile.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtShapeFile.Type = NORNERIO.Standard.Controls.Eingabe.eType.Standard
+        Me.txtShapeFile.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtShapeFile.Value = ""
         Me.txtShapeFile.ValueMember = ""
         '

@@ -134,7 +134,7 @@ Public Class frmImportShapeInfos
 		With cboEPSGShape
 			' Reset the combo and field list before any check, so every early exit below leaves
 			' them disabled and empty.
-			.EPSG = clsCoordinateSystems.eKnownEPSGSystems.None
+			.EPSG = clsCoordinateSystems.eKnownEPSGSystems.Unbekannt
 			.Enabled = False
 		End With
 		With txtShapeField
@@ -181,17 +181,17 @@ Public Class frmImportShapeInfos
 			Dim dMiddel As Double = (_ShapeFile.Extent.MaxX + _ShapeFile.Extent.MinX) / 2
 
 			If (dMiddel < 180) Then
-				cboEPSGShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.WGS84
+				cboEPSGShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84
 			ElseIf (dMiddel < 3000000) Then
-				cboEPSGShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems._31466_Gauß_Krüger_Zone_2
+				cboEPSGShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.Gauß_Krueger_Bessel_2_Streifen
 			ElseIf (dMiddel < 4000000) Then
-				cboEPSGShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems._31467_Gauß_Krüger_Zone_3
+				cboEPSGShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.Gauß_Krueger_Bessel_3_Streifen
 			ElseIf (dMiddel < 5000000) Then
-				cboEPSGShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems._31468_Gauß_Krüger_Zone_4
+				cboEPSGShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.Gauß_Krueger_Bessel_4_Streifen
 			ElseIf (dMiddel < 6000000) Then
-				cboEPSGShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems._31469_Gauß_Krüger_Zone_5
+				cboEPSGShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.Gauß_Krueger_Bessel_5_Streifen
 			Else
-				cboEPSGShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems._5650_ETRS89_UTM_Zone_33N
+				cboEPSGShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.UTM_ETRS_89_Zone_33_N_MV
 			End If
 		End If
 

@@ -75,11 +75,11 @@ Partial Class frmPRJCreator
     Me.txtMainDirectory.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
     Me.txtMainDirectory.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
     Me.txtMainDirectory.BackGroundColor = System.Drawing.Color.Empty
-    Me.txtMainDirectory.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.NoImage
+    Me.txtMainDirectory.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
     Me.txtMainDirectory.ButtonTabStop = False
     Me.txtMainDirectory.ButtonToolTip = ""
     Me.txtMainDirectory.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.txtMainDirectory.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckOnSameTextWithDifferentCase
+    Me.txtMainDirectory.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
     Me.txtMainDirectory.ContextMenuInt = Nothing
     Me.txtMainDirectory.DisplayMember = ""
     Me.txtMainDirectory.DisplayText = ""
@@ -127,7 +127,7 @@ Partial Class frmPRJCreator
     Me.cboEPSG.AllowedSystems = ""
     Me.cboEPSG.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-    Me.cboEPSG.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Pulkovo1942GK
+    Me.cboEPSG.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Gauß_Krueger_Pulkovo_194283_Zone_3
     Me.cboEPSG.IsLabelBold = False
     Me.cboEPSG.IsLabelVisible = True
     Me.cboEPSG.Label = "Referenzsystem"

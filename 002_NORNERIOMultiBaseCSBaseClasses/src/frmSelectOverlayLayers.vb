@@ -194,7 +194,7 @@ Public Class frmSelectOverlayLayers
                 .HeaderText = "ScaleHint-Maximum festlegen"
             End If
             .IsHeaderVisible = True
-            .Type = NORNERIO.Standard.Controls.Eingabe.eType.Zahlen
+            .Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
             ' Only digits are accepted, so no decimal point or minus sign can be entered. The text
             ' is saved as entered and read back with CDbl in RefreshData.
             .AllowedChars = "0123456789"
@@ -253,8 +253,8 @@ Public Class frmSelectOverlayLayers
                     If keyvalue.Key.Trim.ToLower = strLayerkey.Trim.ToLower Then
                         ' Credentials are written straight onto the service objects in
                         ' OverlayMaps, not into the grid, so the OK button does not affect them.
-                        keyvalue.Value.UsernameIntern = strUsername
-                        keyvalue.Value.PasswordIntern = strKennwort
+                        keyvalue.Value.Username = strUsername
+                        keyvalue.Value.Password = NORNERIO.Standard.Components.clsGlobalFunctions.Encrypt(strKennwort)
                         Exit For
                     End If
                 Next

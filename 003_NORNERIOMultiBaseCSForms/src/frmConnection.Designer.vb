@@ -137,12 +137,12 @@ Partial Class frmConnection
 		Me.txtFileName.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
 		Me.txtFileName.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
 		Me.txtFileName.BackGroundColor = System.Drawing.Color.Empty
-		Me.txtFileName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Folder
+		Me.txtFileName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
 		Me.txtFileName.ButtonImageUser = Nothing
 		Me.txtFileName.ButtonTabStop = False
 		Me.txtFileName.ButtonToolTip = "Dateidialog öffnen"
 		Me.txtFileName.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-		Me.txtFileName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ShowOnlySelected
+		Me.txtFileName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
 		Me.txtFileName.ContextMenuInt = Nothing
 		Me.txtFileName.DisplayMember = ""
 		Me.txtFileName.DisplayText = ""
@@ -189,7 +189,7 @@ Partial Class frmConnection
 		Me.txtFileName.TextColor = System.Drawing.Color.Black
 		Me.txtFileName.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
 		Me.txtFileName.TextReadOnlyColor = System.Drawing.Color.Gray
-		Me.txtFileName.Type = NORNERIO.Standard.Controls.Eingabe.eType.File
+		Me.txtFileName.Type = NORNERIO.Standard.Controls.Eingabe.eType.FileOpen
 		Me.txtFileName.Value = ""
 		Me.txtFileName.ValueMember = ""
 		'
@@ -203,12 +203,12 @@ Partial Class frmConnection
 		Me.txtConnectionString.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
 		Me.txtConnectionString.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
 		Me.txtConnectionString.BackGroundColor = System.Drawing.Color.Empty
-		Me.txtConnectionString.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Folder
+		Me.txtConnectionString.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
 		Me.txtConnectionString.ButtonImageUser = Nothing
 		Me.txtConnectionString.ButtonTabStop = False
 		Me.txtConnectionString.ButtonToolTip = ""
 		Me.txtConnectionString.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-		Me.txtConnectionString.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ShowOnlySelected
+		Me.txtConnectionString.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
 		Me.txtConnectionString.ContextMenuInt = Nothing
 		Me.txtConnectionString.DisplayMember = ""
 		Me.txtConnectionString.DisplayText = ""
@@ -255,7 +255,7 @@ Partial Class frmConnection
 		Me.txtConnectionString.TextColor = System.Drawing.Color.Black
 		Me.txtConnectionString.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
 		Me.txtConnectionString.TextReadOnlyColor = System.Drawing.Color.Black
-		Me.txtConnectionString.Type = NORNERIO.Standard.Controls.Eingabe.eType.Combo
+		Me.txtConnectionString.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
 		Me.txtConnectionString.Value = ""
 		Me.txtConnectionString.ValueMember = ""
 		'
@@ -333,12 +333,12 @@ Partial Class frmConnection
 		Me.cboCommandTimeOut.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
 		Me.cboCommandTimeOut.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
 		Me.cboCommandTimeOut.BackGroundColor = System.Drawing.Color.Empty
-		Me.cboCommandTimeOut.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Folder
+		Me.cboCommandTimeOut.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
 		Me.cboCommandTimeOut.ButtonImageUser = Nothing
 		Me.cboCommandTimeOut.ButtonTabStop = False
 		Me.cboCommandTimeOut.ButtonToolTip = ""
 		Me.cboCommandTimeOut.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-		Me.cboCommandTimeOut.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ShowOnlySelected
+		Me.cboCommandTimeOut.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
 		Me.cboCommandTimeOut.ContextMenuInt = Nothing
 		Me.cboCommandTimeOut.DisplayMember = ""
 		Me.cboCommandTimeOut.DisplayText = ""
@@ -385,7 +385,7 @@ Partial Class frmConnection
 		Me.cboCommandTimeOut.TextColor = System.Drawing.Color.Black
 		Me.cboCommandTimeOut.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
 		Me.cboCommandTimeOut.TextReadOnlyColor = System.Drawing.Color.Gray
-		Me.cboCommandTimeOut.Type = NORNERIO.Standard.Controls.Eingabe.eType.Numeric
+		Me.cboCommandTimeOut.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
 		Me.cboCommandTimeOut.Value = ""
 		Me.cboCommandTimeOut.ValueMember = ""
 		Me.cboCommandTimeOut.Visible = False

@@ -33,12 +33,12 @@ Public Class frmConnection
 			If optFile.Checked Then
 				Select Case IO.Path.GetExtension(Filename).Trim().ToLower
 					Case ".udl", ".postgresql", ".connectionstring"
-						Return clsEnums.eConnectionType.UDLorPostgreSQLConnectionString
+						Return clsEnums.eConnectionType.UDLFile
 				End Select
 				Return clsEnums.eConnectionType.File
 			End If
 
-			Return clsEnums.eConnectionType.ServerConnectionString
+			Return clsEnums.eConnectionType.ConnectionString
 
 		End Get
 	End Property
@@ -329,13 +329,13 @@ Public Class frmConnection
 			udl.FromConnectionString(_App.Version.INIFileData.Default_ConnectionString_DataBase.Trim)
 
 			Select Case udl.DBMS
-				Case Standard.BaseClasses.Enums.eDBMS.Oracle
+				Case Standard.BaseClasses.Enums.eDBMS.eOracle
 					imgSQLite = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.BirdBase)
 
-				Case Standard.BaseClasses.Enums.eDBMS.MySQL
+				Case Standard.BaseClasses.Enums.eDBMS.eMySQL
 					imgSQLite = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.BirdBase)
 
-				Case Standard.BaseClasses.Enums.eDBMS.SQLox
+				Case Standard.BaseClasses.Enums.eDBMS.eSQLServer
 					imgSQLite = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.BirdBaseMultiBaseCSDatabase_16x16_72)
 
 				Case Else
@@ -359,13 +359,13 @@ Public Class frmConnection
 				udl.FromConnectionString(_App.Version.INIFileData.ConnectionStrings(sKey).ConnectionString.Trim)
 
 				Select Case udl.DBMS
-					Case Standard.BaseClasses.Enums.eDBMS.Oracle
+					Case Standard.BaseClasses.Enums.eDBMS.eOracle
 						imgSQLite = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.BirdBase)
 
-					Case Standard.BaseClasses.Enums.eDBMS.MySQL
+					Case Standard.BaseClasses.Enums.eDBMS.eMySQL
 						imgSQLite = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.BirdBase)
 
-					Case Standard.BaseClasses.Enums.eDBMS.SQLox
+					Case Standard.BaseClasses.Enums.eDBMS.eSQLServer
 						imgSQLite = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.BirdBaseMultiBaseCSDatabase_16x16_72)
 
 					' Resetting to Nothing keeps the previous entry's icon from carrying over,
@@ -493,10 +493,10 @@ Public Class frmConnection
 		' DataBaseType holds the enum as a numeric string, since CStr on an enum yields its
 		' number. Both file kinds select optFile; any other or missing value selects the server
 		' option.
-		Select Case _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "DataBaseType", CInt(clsEnums.eConnectionType.ServerConnectionString).ToString)
+		Select Case _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "DataBaseType", CInt(clsEnums.eConnectionType.ConnectionString).ToString)
 			Case CInt(clsEnums.eConnectionType.File).ToString
 				optFile.Checked = True
-			Case CInt(clsEnums.eConnectionType.UDLorPostgreSQLConnectionString).ToString
+			Case CInt(clsEnums.eConnectionType.UDLFile).ToString
 				optFile.Checked = True
 			Case Else
 				optConnectionString.Checked = True
@@ -556,14 +556,14 @@ Public Class frmConnection
 
 		Select Case ConnectionType
 
-			Case clsEnums.eConnectionType.File, clsEnums.eConnectionType.UDLorPostgreSQLConnectionString
+			Case clsEnums.eConnectionType.File, clsEnums.eConnectionType.UDLFile
 				' Both file kinds are stored as File, and ConnectionType derives the UDL kind
 				' again from the extension.
 				_App.NetObjects.Registry.Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "DataBaseType", CStr(clsEnums.eConnectionType.File))
 				_App.NetObjects.Registry.Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "LastOpenFile", Filename)
 
 			Case Else
-				_App.NetObjects.Registry.Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "DataBaseType", CStr(clsEnums.eConnectionType.ServerConnectionString))
+				_App.NetObjects.Registry.Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "DataBaseType", CStr(clsEnums.eConnectionType.ConnectionString))
 
 				' The raw control value is saved, not the decrypted ConnectionString. RefreshData
 				' compares this saved value with the combo items' Tags.
@@ -628,7 +628,7 @@ Public Class frmConnection
 
 			' ConnectionType only needs optFile here; the file name is set afterwards.
 			Select Case ConnectionType
-				Case clsEnums.eConnectionType.File, clsEnums.eConnectionType.UDLorPostgreSQLConnectionString
+				Case clsEnums.eConnectionType.File, clsEnums.eConnectionType.UDLFile
 					txtFileName.Visible = True
 					txtConnectionString.Visible = False
 					txtConnectionStringFilter.Visible = False
@@ -756,11 +756,11 @@ Public Class frmConnection
 	End Sub
 
 	Private Sub frmConnection_HelpButtonClicked(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles Me.HelpButtonClicked
-		_App.System.ShowHelp(clsEnums.eHelpContext.SQLe_form_Connect, "")
+		_App.System.ShowHelp(clsEnums.eHelpContext.Anwendung_Uebersicht, "")
 	End Sub
 
 	Private Sub cmdHilfe_Click(sender As Object, e As EventArgs) Handles cmdHilfe.Click
-		_App.System.ShowHelp(clsEnums.eHelpContext.SQLe_form_Connect, "")
+		_App.System.ShowHelp(clsEnums.eHelpContext.Anwendung_Uebersicht, "")
 	End Sub
 
 	Private Sub frmConnection_Shown(sender As Object, e As EventArgs) Handles Me.Shown

@@ -87,11 +87,11 @@ Partial Class frmCreateDataBase
         Me.txtProjektName.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtProjektName.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtProjektName.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtProjektName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.nNotSet
+        Me.txtProjektName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtProjektName.ButtonTabStop = False
         Me.txtProjektName.ButtonToolTip = ""
         Me.txtProjektName.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtProjektName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.nDefault
+        Me.txtProjektName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtProjektName.ContextMenuInt = Nothing
         Me.txtProjektName.DisplayMember = ""
         Me.txtProjektName.DisplayText = ""
@@ -133,7 +133,7 @@ Partial Class frmCreateDataBase
         Me.txtProjektName.TextColor = System.Drawing.Color.Black
         Me.txtProjektName.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtProjektName.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtProjektName.Type = NORNERIO.Standard.Controls.Eingabe.eType.nString
+        Me.txtProjektName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtProjektName.Value = ""
         Me.txtProjektName.ValueMember = ""
         '
@@ -145,11 +145,11 @@ Partial Class frmCreateDataBase
         Me.txtDataBaseName.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtDataBaseName.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtDataBaseName.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtDataBaseName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.nNotSet
+        Me.txtDataBaseName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtDataBaseName.ButtonTabStop = False
         Me.txtDataBaseName.ButtonToolTip = ""
         Me.txtDataBaseName.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtDataBaseName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.nDefault
+        Me.txtDataBaseName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtDataBaseName.ContextMenuInt = Nothing
         Me.txtDataBaseName.DisplayMember = ""
         Me.txtDataBaseName.DisplayText = ""
@@ -191,7 +191,7 @@ Partial Class frmCreateDataBase
         Me.txtDataBaseName.TextColor = System.Drawing.Color.Black
         Me.txtDataBaseName.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtDataBaseName.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtDataBaseName.Type = NORNERIO.Standard.Controls.Eingabe.eType.nString
+        Me.txtDataBaseName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtDataBaseName.Value = ""
         Me.txtDataBaseName.ValueMember = ""
         '
@@ -203,11 +203,11 @@ Partial Class frmCreateDataBase
         Me.txtDataBasePath.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtDataBasePath.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtDataBasePath.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtDataBasePath.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.nNotSet
+        Me.txtDataBasePath.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtDataBasePath.ButtonTabStop = False
         Me.txtDataBasePath.ButtonToolTip = ""
         Me.txtDataBasePath.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtDataBasePath.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.nDefault
+        Me.txtDataBasePath.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtDataBasePath.ContextMenuInt = Nothing
         Me.txtDataBasePath.DisplayMember = ""
         Me.txtDataBasePath.DisplayText = ""
@@ -249,7 +249,7 @@ Partial Class frmCreateDataBase
         Me.txtDataBasePath.TextColor = System.Drawing.Color.Black
         Me.txtDataBasePath.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtDataBasePath.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtDataBasePath.Type = NORNERIO.Standard.Controls.Eingabe.eType.nString
+        Me.txtDataBasePath.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtDataBasePath.Value = ""
         Me.txtDataBasePath.ValueMember = ""
         '

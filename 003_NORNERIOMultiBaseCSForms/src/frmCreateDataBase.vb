@@ -23,7 +23,7 @@ Public Class frmCreateDataBase
     Private _App As clsApplication = Nothing
     Private _SQL_Server As Server
     Private _SQL_Server_LocalDB As Server
-    Private _DataBaseType As clsEnums.eCreateDataBaseType = clsEnums.eCreateDataBaseType.nSqlServer
+    Private _DataBaseType As clsEnums.eCreateDataBaseType = clsEnums.eCreateDataBaseType.SQLServer
 
     ''' <summary>
     ''' Setting the type re-runs RefreshData so the header text and the path preview follow the
@@ -162,7 +162,7 @@ Public Class frmCreateDataBase
         ProjektName = "MultiBaseCS_" + ProjektName
 
         Select Case DataBaseType
-            Case clsEnums.eCreateDataBaseType.nSqlLocalDB
+            Case clsEnums.eCreateDataBaseType.SQLExpressLocalDB
                 TestPath = _App.Version.LocalDBPath
 
                 ' A trailing backslash is cut so the later join with "\" never doubles it.
@@ -170,7 +170,7 @@ Public Class frmCreateDataBase
                     TestPath = TestPath.Substring(0, TestPath.Length - 1)
                 End If
 
-            Case clsEnums.eCreateDataBaseType.nSqlServer
+            Case clsEnums.eCreateDataBaseType.SQLServer
                 TestPath = SQL_Server.MasterDBPath
 
                 If TestPath.EndsWith("\") Then
@@ -192,7 +192,7 @@ Public Class frmCreateDataBase
         Prefix = "50"
 
         Select Case DataBaseType
-            Case clsEnums.eCreateDataBaseType.nSqlLocalDB
+            Case clsEnums.eCreateDataBaseType.SQLExpressLocalDB
                 ' On LocalDB an existing database can be replaced after the user confirms. Errors
                 ' from Drop are ignored, and any leftover .mdf/.ldf pair is deleted. The second
                 ' check stops creation if the .mdf is still there.
@@ -223,7 +223,7 @@ Public Class frmCreateDataBase
                         Exit Sub
                     End If
                 End If
-            Case clsEnums.eCreateDataBaseType.nSqlServer
+            Case clsEnums.eCreateDataBaseType.SQLServer
                 ' On SQL Server an existing database, or an .mdf file of that name, always stops
                 ' creation; nothing is overwritten here.
                 If SQL_Server.Databases.Contains(ProjektName) Then
@@ -242,7 +242,7 @@ Public Class frmCreateDataBase
         End Select
 
         Select Case DataBaseType
-            Case clsEnums.eCreateDataBaseType.nSqlServer
+            Case clsEnums.eCreateDataBaseType.SQLServer
                 NewDataBase = New Database(SQL_Server, ProjektName)
                 With NewDataBase
                     .DatabaseOptions.AutoShrink = False
@@ -256,7 +256,7 @@ Public Class frmCreateDataBase
                     .Create()
                 End With
 
-            Case clsEnums.eCreateDataBaseType.nSqlLocalDB
+            Case clsEnums.eCreateDataBaseType.SQLExpressLocalDB
                 NewDataBase = New Database(SQL_Server_LocalDB, ProjektName)
                 With NewDataBase
                     .DatabaseOptions.AutoShrink = False
@@ -285,11 +285,11 @@ Public Class frmCreateDataBase
             Next Index2
 
             Select Case DataBaseType
-                Case clsEnums.eCreateDataBaseType.nSqlLocalDB
+                Case clsEnums.eCreateDataBaseType.SQLExpressLocalDB
                     If SQL_Server_LocalDB.Databases.Contains(ProjektName) Then
                         Exit Do
                     End If
-                Case clsEnums.eCreateDataBaseType.nSqlServer
+                Case clsEnums.eCreateDataBaseType.SQLServer
                     If SQL_Server.Databases.Contains(ProjektName) Then
                         Exit Do
                     End If
@@ -346,9 +346,9 @@ Public Class frmCreateDataBase
 
         ' LocalDB needs no service login, so only the SQL Server branch maps a user.
         Select Case DataBaseType
-            Case clsEnums.eCreateDataBaseType.nSqlLocalDB
+            Case clsEnums.eCreateDataBaseType.SQLExpressLocalDB
 
-            Case clsEnums.eCreateDataBaseType.nSqlServer
+            Case clsEnums.eCreateDataBaseType.SQLServer
                 'allgemeinen User für den HomeService anlegen (immer gleich, um ohne Usernamen connecten zu können)
 
                 Dim HomeServerLogin As Login
@@ -432,9 +432,9 @@ Public Class frmCreateDataBase
         Dim CheckSuccess As Match
 
         Select Case DataBaseType
-            Case clsEnums.eCreateDataBaseType.nSqlLocalDB
+            Case clsEnums.eCreateDataBaseType.SQLExpressLocalDB
                 KryptonHeader.Text = "Neue MultiBaseCS Datenbank anlegen (LocalDB)"
-            Case clsEnums.eCreateDataBaseType.nSqlServer
+            Case clsEnums.eCreateDataBaseType.SQLServer
                 KryptonHeader.Text = "Neue MultiBaseCS Datenbank anlegen"
         End Select
 
@@ -464,13 +464,13 @@ Public Class frmCreateDataBase
         txtDataBaseName.Value = ProjektName
 
         Select Case DataBaseType
-            Case clsEnums.eCreateDataBaseType.nSqlLocalDB
+            Case clsEnums.eCreateDataBaseType.SQLExpressLocalDB
                 LocalPath = _App.Version.LocalDBPath
 
                 If LocalPath.EndsWith("\") Then
                     LocalPath = LocalPath.Substring(0, LocalPath.Length - 1)
                 End If
-            Case clsEnums.eCreateDataBaseType.nSqlServer
+            Case clsEnums.eCreateDataBaseType.SQLServer
                 ' For SQL Server, reading MasterDBPath goes to the server on every name change.
                 LocalPath = SQL_Server.MasterDBPath
 
@@ -488,14 +488,14 @@ Public Class frmCreateDataBase
     End Sub
 
     Private Sub FormFooter_HelpButtonClick() Handles FormFooter.HelpButtonClick
-        _App.System.ShowHelp(clsEnums.eHelpContext.nCreateDatabase, "")
+        _App.System.ShowHelp(clsEnums.eHelpContext.SQL_Server_MultiBaseCS_Datenbank_anlegen, "")
     End Sub
 
     ''' <summary>
     ''' The title-bar help button opens the same help context as the footer button.
     ''' </summary>
     Private Sub frmConnection_HelpButtonClicked(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.HelpButtonClicked
-        _App.System.ShowHelp(clsEnums.eHelpContext.nCreateDatabase, "")
+        _App.System.ShowHelp(clsEnums.eHelpContext.SQL_Server_MultiBaseCS_Datenbank_anlegen, "")
     End Sub
 
 #End Region

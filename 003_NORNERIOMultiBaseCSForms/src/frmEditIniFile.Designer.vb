@@ -110,12 +110,12 @@ Partial Class frmEditIniFile
         Me.txtDefaultWebFileTileCache.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtDefaultWebFileTileCache.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtDefaultWebFileTileCache.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtDefaultWebFileTileCache.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Undefiniert
+        Me.txtDefaultWebFileTileCache.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtDefaultWebFileTileCache.ButtonImageUser = Nothing
         Me.txtDefaultWebFileTileCache.ButtonTabStop = False
         Me.txtDefaultWebFileTileCache.ButtonToolTip = "Dateidialog öffnen"
         Me.txtDefaultWebFileTileCache.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtDefaultWebFileTileCache.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckSelected
+        Me.txtDefaultWebFileTileCache.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtDefaultWebFileTileCache.ContextMenuInt = Nothing
         Me.txtDefaultWebFileTileCache.DisplayMember = ""
         Me.txtDefaultWebFileTileCache.DisplayText = ""
@@ -162,7 +162,7 @@ Partial Class frmEditIniFile
         Me.txtDefaultWebFileTileCache.TextColor = System.Drawing.Color.Black
         Me.txtDefaultWebFileTileCache.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtDefaultWebFileTileCache.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtDefaultWebFileTileCache.Type = NORNERIO.Standard.Controls.Eingabe.eType.DirectoryDialog
+        Me.txtDefaultWebFileTileCache.Type = NORNERIO.Standard.Controls.Eingabe.eType.FolderSelect
         Me.txtDefaultWebFileTileCache.Value = ""
         Me.txtDefaultWebFileTileCache.ValueMember = ""
         '
@@ -174,12 +174,12 @@ Partial Class frmEditIniFile
         Me.cboDefaultMapMode.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboDefaultMapMode.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboDefaultMapMode.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboDefaultMapMode.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Undefiniert
+        Me.cboDefaultMapMode.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboDefaultMapMode.ButtonImageUser = Nothing
         Me.cboDefaultMapMode.ButtonTabStop = False
         Me.cboDefaultMapMode.ButtonToolTip = "Dateidialog öffnen"
         Me.cboDefaultMapMode.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboDefaultMapMode.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckSelected
+        Me.cboDefaultMapMode.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboDefaultMapMode.ContextMenuInt = Nothing
         Me.cboDefaultMapMode.DisplayMember = ""
         Me.cboDefaultMapMode.DisplayText = ""
@@ -226,7 +226,7 @@ Partial Class frmEditIniFile
         Me.cboDefaultMapMode.TextColor = System.Drawing.Color.Black
         Me.cboDefaultMapMode.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboDefaultMapMode.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboDefaultMapMode.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.cboDefaultMapMode.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboDefaultMapMode.Value = ""
         Me.cboDefaultMapMode.ValueMember = ""
         '
@@ -238,12 +238,12 @@ Partial Class frmEditIniFile
         Me.txtDefaultPicturePath.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtDefaultPicturePath.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtDefaultPicturePath.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtDefaultPicturePath.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Undefiniert
+        Me.txtDefaultPicturePath.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtDefaultPicturePath.ButtonImageUser = Nothing
         Me.txtDefaultPicturePath.ButtonTabStop = False
         Me.txtDefaultPicturePath.ButtonToolTip = "Dateidialog öffnen"
         Me.txtDefaultPicturePath.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtDefaultPicturePath.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckSelected
+        Me.txtDefaultPicturePath.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtDefaultPicturePath.ContextMenuInt = Nothing
         Me.txtDefaultPicturePath.DisplayMember = ""
         Me.txtDefaultPicturePath.DisplayText = ""
@@ -290,7 +290,7 @@ Partial Class frmEditIniFile
         Me.txtDefaultPicturePath.TextColor = System.Drawing.Color.Black
         Me.txtDefaultPicturePath.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtDefaultPicturePath.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtDefaultPicturePath.Type = NORNERIO.Standard.Controls.Eingabe.eType.DirectoryDialog
+        Me.txtDefaultPicturePath.Type = NORNERIO.Standard.Controls.Eingabe.eType.FolderSelect
         Me.txtDefaultPicturePath.Value = ""
         Me.txtDefaultPicturePath.ValueMember = ""
         '
@@ -302,12 +302,12 @@ Partial Class frmEditIniFile
         Me.txtDefaultConnectionWebTileCache.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtDefaultConnectionWebTileCache.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtDefaultConnectionWebTileCache.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtDefaultConnectionWebTileCache.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Undefiniert
+        Me.txtDefaultConnectionWebTileCache.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtDefaultConnectionWebTileCache.ButtonImageUser = Nothing
         Me.txtDefaultConnectionWebTileCache.ButtonTabStop = False
         Me.txtDefaultConnectionWebTileCache.ButtonToolTip = "Dateidialog öffnen"
         Me.txtDefaultConnectionWebTileCache.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtDefaultConnectionWebTileCache.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckSelected
+        Me.txtDefaultConnectionWebTileCache.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtDefaultConnectionWebTileCache.ContextMenuInt = Nothing
         Me.txtDefaultConnectionWebTileCache.DisplayMember = ""
         Me.txtDefaultConnectionWebTileCache.DisplayText = ""
@@ -354,7 +354,7 @@ Partial Class frmEditIniFile
         Me.txtDefaultConnectionWebTileCache.TextColor = System.Drawing.Color.Black
         Me.txtDefaultConnectionWebTileCache.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtDefaultConnectionWebTileCache.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtDefaultConnectionWebTileCache.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtDefaultConnectionWebTileCache.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtDefaultConnectionWebTileCache.Value = ""
         Me.txtDefaultConnectionWebTileCache.ValueMember = ""
         '
@@ -366,12 +366,12 @@ Partial Class frmEditIniFile
         Me.txtDefaultConnectionReferenz.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtDefaultConnectionReferenz.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtDefaultConnectionReferenz.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtDefaultConnectionReferenz.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Undefiniert
+        Me.txtDefaultConnectionReferenz.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtDefaultConnectionReferenz.ButtonImageUser = Nothing
         Me.txtDefaultConnectionReferenz.ButtonTabStop = False
         Me.txtDefaultConnectionReferenz.ButtonToolTip = "Dateidialog öffnen"
         Me.txtDefaultConnectionReferenz.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtDefaultConnectionReferenz.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckSelected
+        Me.txtDefaultConnectionReferenz.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtDefaultConnectionReferenz.ContextMenuInt = Nothing
         Me.txtDefaultConnectionReferenz.DisplayMember = ""
         Me.txtDefaultConnectionReferenz.DisplayText = ""
@@ -418,7 +418,7 @@ Partial Class frmEditIniFile
         Me.txtDefaultConnectionReferenz.TextColor = System.Drawing.Color.Black
         Me.txtDefaultConnectionReferenz.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtDefaultConnectionReferenz.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtDefaultConnectionReferenz.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtDefaultConnectionReferenz.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtDefaultConnectionReferenz.Value = ""
         Me.txtDefaultConnectionReferenz.ValueMember = ""
         '
@@ -430,12 +430,12 @@ Partial Class frmEditIniFile
         Me.txtDefaultConnectionStringLicense.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtDefaultConnectionStringLicense.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtDefaultConnectionStringLicense.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtDefaultConnectionStringLicense.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Undefiniert
+        Me.txtDefaultConnectionStringLicense.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtDefaultConnectionStringLicense.ButtonImageUser = Nothing
         Me.txtDefaultConnectionStringLicense.ButtonTabStop = False
         Me.txtDefaultConnectionStringLicense.ButtonToolTip = "Dateidialog öffnen"
         Me.txtDefaultConnectionStringLicense.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtDefaultConnectionStringLicense.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckSelected
+        Me.txtDefaultConnectionStringLicense.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtDefaultConnectionStringLicense.ContextMenuInt = Nothing
         Me.txtDefaultConnectionStringLicense.DisplayMember = ""
         Me.txtDefaultConnectionStringLicense.DisplayText = ""
@@ -482,7 +482,7 @@ Partial Class frmEditIniFile
         Me.txtDefaultConnectionStringLicense.TextColor = System.Drawing.Color.Black
         Me.txtDefaultConnectionStringLicense.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtDefaultConnectionStringLicense.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtDefaultConnectionStringLicense.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtDefaultConnectionStringLicense.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtDefaultConnectionStringLicense.Value = ""
         Me.txtDefaultConnectionStringLicense.ValueMember = ""
         '
@@ -494,12 +494,12 @@ Partial Class frmEditIniFile
         Me.txtDefaultConnectionString.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtDefaultConnectionString.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtDefaultConnectionString.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtDefaultConnectionString.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Undefiniert
+        Me.txtDefaultConnectionString.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtDefaultConnectionString.ButtonImageUser = Nothing
         Me.txtDefaultConnectionString.ButtonTabStop = False
         Me.txtDefaultConnectionString.ButtonToolTip = ""
         Me.txtDefaultConnectionString.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtDefaultConnectionString.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckSelected
+        Me.txtDefaultConnectionString.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtDefaultConnectionString.ContextMenuInt = Nothing
         Me.txtDefaultConnectionString.DisplayMember = ""
         Me.txtDefaultConnectionString.DisplayText = ""
@@ -546,7 +546,7 @@ Partial Class frmEditIniFile
         Me.txtDefaultConnectionString.TextColor = System.Drawing.Color.Black
         Me.txtDefaultConnectionString.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtDefaultConnectionString.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtDefaultConnectionString.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtDefaultConnectionString.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtDefaultConnectionString.Value = ""
         Me.txtDefaultConnectionString.ValueMember = ""
         '
@@ -596,12 +596,12 @@ Partial Class frmEditIniFile
         Me.txtProxyPort.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtProxyPort.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtProxyPort.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtProxyPort.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Undefiniert
+        Me.txtProxyPort.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtProxyPort.ButtonImageUser = Nothing
         Me.txtProxyPort.ButtonTabStop = False
         Me.txtProxyPort.ButtonToolTip = ""
         Me.txtProxyPort.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtProxyPort.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckSelected
+        Me.txtProxyPort.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtProxyPort.ContextMenuInt = Nothing
         Me.txtProxyPort.DisplayMember = ""
         Me.txtProxyPort.DisplayText = ""
@@ -648,7 +648,7 @@ Partial Class frmEditIniFile
         Me.txtProxyPort.TextColor = System.Drawing.Color.Black
         Me.txtProxyPort.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtProxyPort.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtProxyPort.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtProxyPort.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtProxyPort.Value = ""
         Me.txtProxyPort.ValueMember = ""
         '
@@ -660,12 +660,12 @@ Partial Class frmEditIniFile
         Me.cboProxyModus.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboProxyModus.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboProxyModus.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboProxyModus.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Undefiniert
+        Me.cboProxyModus.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboProxyModus.ButtonImageUser = Nothing
         Me.cboProxyModus.ButtonTabStop = False
         Me.cboProxyModus.ButtonToolTip = "Dateidialog öffnen"
         Me.cboProxyModus.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboProxyModus.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckSelected
+        Me.cboProxyModus.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboProxyModus.ContextMenuInt = Nothing
         Me.cboProxyModus.DisplayMember = ""
         Me.cboProxyModus.DisplayText = ""
@@ -712,7 +712,7 @@ Partial Class frmEditIniFile
         Me.cboProxyModus.TextColor = System.Drawing.Color.Black
         Me.cboProxyModus.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboProxyModus.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboProxyModus.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.cboProxyModus.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboProxyModus.Value = ""
         Me.cboProxyModus.ValueMember = ""
         '
@@ -724,12 +724,12 @@ Partial Class frmEditIniFile
         Me.txtProxyAdresse.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtProxyAdresse.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtProxyAdresse.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtProxyAdresse.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Undefiniert
+        Me.txtProxyAdresse.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtProxyAdresse.ButtonImageUser = Nothing
         Me.txtProxyAdresse.ButtonTabStop = False
         Me.txtProxyAdresse.ButtonToolTip = ""
         Me.txtProxyAdresse.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtProxyAdresse.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckSelected
+        Me.txtProxyAdresse.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtProxyAdresse.ContextMenuInt = Nothing
         Me.txtProxyAdresse.DisplayMember = ""
         Me.txtProxyAdresse.DisplayText = ""
@@ -776,7 +776,7 @@ Partial Class frmEditIniFile
         Me.txtProxyAdresse.TextColor = System.Drawing.Color.Black
         Me.txtProxyAdresse.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtProxyAdresse.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtProxyAdresse.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtProxyAdresse.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtProxyAdresse.Value = ""
         Me.txtProxyAdresse.ValueMember = ""
         '
@@ -847,12 +847,12 @@ Partial Class frmEditIniFile
         Me.txtAdminWebFileTileCache.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAdminWebFileTileCache.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAdminWebFileTileCache.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAdminWebFileTileCache.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Undefiniert
+        Me.txtAdminWebFileTileCache.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAdminWebFileTileCache.ButtonImageUser = Nothing
         Me.txtAdminWebFileTileCache.ButtonTabStop = False
         Me.txtAdminWebFileTileCache.ButtonToolTip = "Dateidialog öffnen"
         Me.txtAdminWebFileTileCache.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAdminWebFileTileCache.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckSelected
+        Me.txtAdminWebFileTileCache.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAdminWebFileTileCache.ContextMenuInt = Nothing
         Me.txtAdminWebFileTileCache.DisplayMember = ""
         Me.txtAdminWebFileTileCache.DisplayText = ""
@@ -899,7 +899,7 @@ Partial Class frmEditIniFile
         Me.txtAdminWebFileTileCache.TextColor = System.Drawing.Color.Black
         Me.txtAdminWebFileTileCache.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAdminWebFileTileCache.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtAdminWebFileTileCache.Type = NORNERIO.Standard.Controls.Eingabe.eType.DirectoryDialog
+        Me.txtAdminWebFileTileCache.Type = NORNERIO.Standard.Controls.Eingabe.eType.FolderSelect
         Me.txtAdminWebFileTileCache.Value = ""
         Me.txtAdminWebFileTileCache.ValueMember = ""
         '
@@ -911,12 +911,12 @@ Partial Class frmEditIniFile
         Me.txtAdminPicturePath.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAdminPicturePath.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAdminPicturePath.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAdminPicturePath.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Undefiniert
+        Me.txtAdminPicturePath.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAdminPicturePath.ButtonImageUser = Nothing
         Me.txtAdminPicturePath.ButtonTabStop = False
         Me.txtAdminPicturePath.ButtonToolTip = "Dateidialog öffnen"
         Me.txtAdminPicturePath.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAdminPicturePath.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckSelected
+        Me.txtAdminPicturePath.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAdminPicturePath.ContextMenuInt = Nothing
         Me.txtAdminPicturePath.DisplayMember = ""
         Me.txtAdminPicturePath.DisplayText = ""
@@ -963,7 +963,7 @@ Partial Class frmEditIniFile
         Me.txtAdminPicturePath.TextColor = System.Drawing.Color.Black
         Me.txtAdminPicturePath.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAdminPicturePath.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtAdminPicturePath.Type = NORNERIO.Standard.Controls.Eingabe.eType.DirectoryDialog
+        Me.txtAdminPicturePath.Type = NORNERIO.Standard.Controls.Eingabe.eType.FolderSelect
         Me.txtAdminPicturePath.Value = ""
         Me.txtAdminPicturePath.ValueMember = ""
         '
@@ -975,12 +975,12 @@ Partial Class frmEditIniFile
         Me.txtAdminConnectionWebTileCache.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAdminConnectionWebTileCache.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAdminConnectionWebTileCache.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAdminConnectionWebTileCache.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Undefiniert
+        Me.txtAdminConnectionWebTileCache.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAdminConnectionWebTileCache.ButtonImageUser = Nothing
         Me.txtAdminConnectionWebTileCache.ButtonTabStop = False
         Me.txtAdminConnectionWebTileCache.ButtonToolTip = "Dateidialog öffnen"
         Me.txtAdminConnectionWebTileCache.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAdminConnectionWebTileCache.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckSelected
+        Me.txtAdminConnectionWebTileCache.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAdminConnectionWebTileCache.ContextMenuInt = Nothing
         Me.txtAdminConnectionWebTileCache.DisplayMember = ""
         Me.txtAdminConnectionWebTileCache.DisplayText = ""
@@ -1027,7 +1027,7 @@ Partial Class frmEditIniFile
         Me.txtAdminConnectionWebTileCache.TextColor = System.Drawing.Color.Black
         Me.txtAdminConnectionWebTileCache.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAdminConnectionWebTileCache.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtAdminConnectionWebTileCache.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtAdminConnectionWebTileCache.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAdminConnectionWebTileCache.Value = ""
         Me.txtAdminConnectionWebTileCache.ValueMember = ""
         '
@@ -1039,12 +1039,12 @@ Partial Class frmEditIniFile
         Me.txtAdminConnectionReferenz.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAdminConnectionReferenz.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAdminConnectionReferenz.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAdminConnectionReferenz.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Undefiniert
+        Me.txtAdminConnectionReferenz.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAdminConnectionReferenz.ButtonImageUser = Nothing
         Me.txtAdminConnectionReferenz.ButtonTabStop = False
         Me.txtAdminConnectionReferenz.ButtonToolTip = "Dateidialog öffnen"
         Me.txtAdminConnectionReferenz.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAdminConnectionReferenz.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckSelected
+        Me.txtAdminConnectionReferenz.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAdminConnectionReferenz.ContextMenuInt = Nothing
         Me.txtAdminConnectionReferenz.DisplayMember = ""
         Me.txtAdminConnectionReferenz.DisplayText = ""
@@ -1091,7 +1091,7 @@ Partial Class frmEditIniFile
         Me.txtAdminConnectionReferenz.TextColor = System.Drawing.Color.Black
         Me.txtAdminConnectionReferenz.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAdminConnectionReferenz.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtAdminConnectionReferenz.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtAdminConnectionReferenz.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAdminConnectionReferenz.Value = ""
         Me.txtAdminConnectionReferenz.ValueMember = ""
         '

@@ -43,8 +43,8 @@ Public Class frmEditIniFile
     Private Sub InitForm()
         Dim Value As String = ""
 
-        cmdAddDataBase.Image = _App.NetObjects.RessourcenFiles.GetImage(Icons16_ActionsSelectTablesToCopyOutline)
-        cmdRemoveDataBase.Image = _App.NetObjects.RessourcenFiles.GetImage(Icons16_ActionsDeleteSelectedRecordsOutline)
+        cmdAddDataBase.Image = _App.NetObjects.RessourcenFiles.GetImage(Add_Database)
+        cmdRemoveDataBase.Image = _App.NetObjects.RessourcenFiles.GetImage(Delete)
 
         Dim IniFile = New NORNERIO.Standard.BaseClasses.clsINIFile(_App.Version.INIFile)
 
@@ -215,17 +215,17 @@ Public Class frmEditIniFile
                 ' unrecognised DBMS gets the generic database icon.
                 Select Case UDL.DBMS
 
-                    Case eDBMS.PostgreSQL
-                        .Image = _App.NetObjects.RessourcenFiles.GetImage(Icons16_FilesDatabaseType)
+                    Case eDBMS.ePostGreSQL
+                        .Image = _App.NetObjects.RessourcenFiles.GetImage(DataBase_PostGreSQL)
 
-                    Case eDBMS.Oracle
-                        .Image = _App.NetObjects.RessourcenFiles.GetImage(Icons16_FilesDatabaseError)
+                    Case eDBMS.eOracle
+                        .Image = _App.NetObjects.RessourcenFiles.GetImage(DataBase_Oracle)
 
-                    Case eDBMS.MSSQL
-                        .Image = _App.NetObjects.RessourcenFiles.GetImage(Icons16_FilesDatabaseServer)
+                    Case eDBMS.eSQLServer
+                        .Image = _App.NetObjects.RessourcenFiles.GetImage(DataBase_SQLServer)
 
                     Case Else
-                        .Image = _App.NetObjects.RessourcenFiles.GetImage(Icons16_FilesDatabase)
+                        .Image = _App.NetObjects.RessourcenFiles.GetImage(Database_general_2B_16x16_72)
 
                 End Select
 
@@ -261,17 +261,17 @@ Public Class frmEditIniFile
 
                 Select Case UDL.DBMS
 
-                    Case eDBMS.PostgreSQL
-                        .Image = _App.NetObjects.RessourcenFiles.GetImage(Icons16_FilesDatabaseType)
+                    Case eDBMS.ePostGreSQL
+                        .Image = _App.NetObjects.RessourcenFiles.GetImage(DataBase_PostGreSQL)
 
-                    Case eDBMS.Oracle
-                        .Image = _App.NetObjects.RessourcenFiles.GetImage(Icons16_FilesDatabaseError)
+                    Case eDBMS.eOracle
+                        .Image = _App.NetObjects.RessourcenFiles.GetImage(DataBase_Oracle)
 
-                    Case eDBMS.MSSQL
-                        .Image = _App.NetObjects.RessourcenFiles.GetImage(Icons16_FilesDatabaseServer)
+                    Case eDBMS.eSQLServer
+                        .Image = _App.NetObjects.RessourcenFiles.GetImage(DataBase_SQLServer)
 
                     Case Else
-                        .Image = _App.NetObjects.RessourcenFiles.GetImage(Icons16_FilesDatabase)
+                        .Image = _App.NetObjects.RessourcenFiles.GetImage(Database_general_2B_16x16_72)
 
                 End Select
 
@@ -387,17 +387,17 @@ Public Class frmEditIniFile
 
             Select Case UDL.DBMS
 
-                Case eDBMS.PostgreSQL
-                    .Image = _App.NetObjects.RessourcenFiles.GetImage(Icons16_FilesDatabaseType)
+                Case eDBMS.ePostGreSQL
+                    .Image = _App.NetObjects.RessourcenFiles.GetImage(DataBase_PostGreSQL)
 
-                Case eDBMS.Oracle
-                    .Image = _App.NetObjects.RessourcenFiles.GetImage(Icons16_FilesDatabaseError)
+                Case eDBMS.eOracle
+                    .Image = _App.NetObjects.RessourcenFiles.GetImage(DataBase_Oracle)
 
-                Case eDBMS.MSSQL
-                    .Image = _App.NetObjects.RessourcenFiles.GetImage(Icons16_FilesDatabaseServer)
+                Case eDBMS.eSQLServer
+                    .Image = _App.NetObjects.RessourcenFiles.GetImage(DataBase_SQLServer)
 
                 Case Else
-                    .Image = _App.NetObjects.RessourcenFiles.GetImage(Icons16_FilesDatabase)
+                    .Image = _App.NetObjects.RessourcenFiles.GetImage(Database_general_2B_16x16_72)
 
             End Select
 
@@ -455,17 +455,17 @@ Public Class frmEditIniFile
 
             Select Case UDL.DBMS
 
-                Case eDBMS.PostgreSQL
-                    .Image = _App.NetObjects.RessourcenFiles.GetImage(Icons16_FilesDatabaseType)
+                Case eDBMS.ePostGreSQL
+                    .Image = _App.NetObjects.RessourcenFiles.GetImage(DataBase_PostGreSQL)
 
-                Case eDBMS.Oracle
-                    .Image = _App.NetObjects.RessourcenFiles.GetImage(Icons16_FilesDatabaseError)
+                Case eDBMS.eOracle
+                    .Image = _App.NetObjects.RessourcenFiles.GetImage(DataBase_Oracle)
 
-                Case eDBMS.MSSQL
-                    .Image = _App.NetObjects.RessourcenFiles.GetImage(Icons16_FilesDatabaseServer)
+                Case eDBMS.eSQLServer
+                    .Image = _App.NetObjects.RessourcenFiles.GetImage(DataBase_SQLServer)
 
                 Case Else
-                    .Image = _App.NetObjects.RessourcenFiles.GetImage(Icons16_FilesDatabase)
+                    .Image = _App.NetObjects.RessourcenFiles.GetImage(Database_general_2B_16x16_72)
 
             End Select
 

@@ -94,12 +94,12 @@ Partial Class frmEditIniFileConnectionItem
         Me.txtConnectionString.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtConnectionString.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtConnectionString.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtConnectionString.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Kein_Image
+        Me.txtConnectionString.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtConnectionString.ButtonImageUser = Nothing
         Me.txtConnectionString.ButtonTabStop = False
         Me.txtConnectionString.ButtonToolTip = ""
         Me.txtConnectionString.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtConnectionString.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ShowChange
+        Me.txtConnectionString.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtConnectionString.ContextMenuInt = Nothing
         Me.txtConnectionString.DisplayMember = ""
         Me.txtConnectionString.DisplayText = ""
@@ -146,7 +146,7 @@ Partial Class frmEditIniFileConnectionItem
         Me.txtConnectionString.TextColor = System.Drawing.Color.Black
         Me.txtConnectionString.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtConnectionString.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtConnectionString.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtConnectionString.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtConnectionString.Value = ""
         Me.txtConnectionString.ValueMember = ""
         '
@@ -158,12 +158,12 @@ Partial Class frmEditIniFileConnectionItem
         Me.txtCaption.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtCaption.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtCaption.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtCaption.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Kein_Image
+        Me.txtCaption.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtCaption.ButtonImageUser = Nothing
         Me.txtCaption.ButtonTabStop = False
         Me.txtCaption.ButtonToolTip = ""
         Me.txtCaption.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtCaption.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ShowChange
+        Me.txtCaption.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtCaption.ContextMenuInt = Nothing
         Me.txtCaption.DisplayMember = ""
         Me.txtCaption.DisplayText = ""
@@ -210,7 +210,7 @@ Partial Class frmEditIniFileConnectionItem
         Me.txtCaption.TextColor = System.Drawing.Color.Black
         Me.txtCaption.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtCaption.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtCaption.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtCaption.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtCaption.Value = ""
         Me.txtCaption.ValueMember = ""
         '

@@ -43,11 +43,11 @@ Partial Class frmEditLizenz
         Me.txtBemerkung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBemerkung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBemerkung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Suche
+        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtBemerkung.ButtonTabStop = False
         Me.txtBemerkung.ButtonToolTip = ""
         Me.txtBemerkung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.AkzeptiereAlles
+        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtBemerkung.ContextMenuInt = Nothing
         Me.txtBemerkung.DisplayMember = ""
         Me.txtBemerkung.DisplayText = ""
@@ -84,7 +84,7 @@ Partial Class frmEditLizenz
         Me.txtBemerkung.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtBemerkung.TextColor = System.Drawing.Color.Black
         Me.txtBemerkung.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.GroßKleinText
+        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBemerkung.Value = ""
         Me.txtBemerkung.ValueMember = ""
         '
@@ -96,11 +96,11 @@ Partial Class frmEditLizenz
         Me.txtDatumStart.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtDatumStart.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtDatumStart.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtDatumStart.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Suche
+        Me.txtDatumStart.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtDatumStart.ButtonTabStop = False
         Me.txtDatumStart.ButtonToolTip = ""
         Me.txtDatumStart.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtDatumStart.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.AkzeptiereAlles
+        Me.txtDatumStart.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtDatumStart.ContextMenuInt = Nothing
         Me.txtDatumStart.DisplayMember = ""
         Me.txtDatumStart.DisplayText = ""
@@ -147,11 +147,11 @@ Partial Class frmEditLizenz
         Me.txtGUIDLizenz.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtGUIDLizenz.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtGUIDLizenz.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtGUIDLizenz.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Suche
+        Me.txtGUIDLizenz.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtGUIDLizenz.ButtonTabStop = False
         Me.txtGUIDLizenz.ButtonToolTip = ""
         Me.txtGUIDLizenz.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtGUIDLizenz.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.AkzeptiereAlles
+        Me.txtGUIDLizenz.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtGUIDLizenz.ContextMenuInt = Nothing
         Me.txtGUIDLizenz.DisplayMember = ""
         Me.txtGUIDLizenz.DisplayText = ""
@@ -188,7 +188,7 @@ Partial Class frmEditLizenz
         Me.txtGUIDLizenz.TextBackColor = System.Drawing.SystemColors.ControlLightLight
         Me.txtGUIDLizenz.TextColor = System.Drawing.Color.Black
         Me.txtGUIDLizenz.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtGUIDLizenz.Type = NORNERIO.Standard.Controls.Eingabe.eType.GroßKleinText
+        Me.txtGUIDLizenz.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtGUIDLizenz.Value = ""
         Me.txtGUIDLizenz.ValueMember = ""
         '
@@ -200,11 +200,11 @@ Partial Class frmEditLizenz
         Me.txtDatumEnde.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtDatumEnde.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtDatumEnde.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtDatumEnde.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Suche
+        Me.txtDatumEnde.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtDatumEnde.ButtonTabStop = False
         Me.txtDatumEnde.ButtonToolTip = ""
         Me.txtDatumEnde.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtDatumEnde.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.AkzeptiereAlles
+        Me.txtDatumEnde.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtDatumEnde.ContextMenuInt = Nothing
         Me.txtDatumEnde.DisplayMember = ""
         Me.txtDatumEnde.DisplayText = ""
@@ -253,11 +253,11 @@ Partial Class frmEditLizenz
         Me.txtBundesland.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBundesland.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBundesland.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBundesland.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Suche
+        Me.txtBundesland.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtBundesland.ButtonTabStop = False
         Me.txtBundesland.ButtonToolTip = ""
         Me.txtBundesland.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBundesland.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.AkzeptiereAlles
+        Me.txtBundesland.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtBundesland.ContextMenuInt = Nothing
         Me.txtBundesland.DisplayMember = ""
         Me.txtBundesland.DisplayText = ""
@@ -294,7 +294,7 @@ Partial Class frmEditLizenz
         Me.txtBundesland.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtBundesland.TextColor = System.Drawing.Color.Black
         Me.txtBundesland.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtBundesland.Type = NORNERIO.Standard.Controls.Eingabe.eType.Auswahl
+        Me.txtBundesland.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.txtBundesland.Value = ""
         Me.txtBundesland.ValueMember = ""
         '

@@ -51,11 +51,11 @@ Partial Class frmEditLockStatus
         Me.txtBemerkung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBemerkung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBemerkung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Ellipsis
+        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtBemerkung.ButtonTabStop = False
         Me.txtBemerkung.ButtonToolTip = ""
         Me.txtBemerkung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckNotExistingItems
+        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtBemerkung.ContextMenuInt = Nothing
         Me.txtBemerkung.DisplayMember = ""
         Me.txtBemerkung.DisplayText = ""
@@ -92,7 +92,7 @@ Partial Class frmEditLockStatus
         Me.txtBemerkung.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtBemerkung.TextColor = System.Drawing.Color.Black
         Me.txtBemerkung.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.StringBox
+        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBemerkung.Value = ""
         Me.txtBemerkung.ValueMember = ""
         '
@@ -104,11 +104,11 @@ Partial Class frmEditLockStatus
         Me.cboLockType.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboLockType.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboLockType.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboLockType.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Ellipsis
+        Me.cboLockType.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.cboLockType.ButtonTabStop = False
         Me.cboLockType.ButtonToolTip = ""
         Me.cboLockType.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboLockType.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckNotExistingItems
+        Me.cboLockType.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboLockType.ContextMenuInt = Nothing
         Me.cboLockType.DisplayMember = ""
         Me.cboLockType.DisplayText = ""
@@ -145,7 +145,7 @@ Partial Class frmEditLockStatus
         Me.cboLockType.TextBackColor = System.Drawing.Color.White
         Me.cboLockType.TextColor = System.Drawing.Color.Black
         Me.cboLockType.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboLockType.Type = NORNERIO.Standard.Controls.Eingabe.eType.Combobox
+        Me.cboLockType.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboLockType.Value = ""
         Me.cboLockType.ValueMember = ""
         '

@@ -7,7 +7,7 @@ Public Class frmEditLockStatus
     Private Const cErrorModul = "frmEditLockStatus"
 
     Private _App As New BaseClasses.clsApplication
-    Private _ID_Entity As eLockEntity = eLockEntity.Element
+    Private _ID_Entity As eLockEntity = eLockEntity.Beobachtungen
 
     Public Property [Application] As BaseClasses.clsApplication
         Get
@@ -82,7 +82,7 @@ Public Class frmEditLockStatus
                     .Clear()
                     ' Sorting is turned off so the list keeps the order of the data source.
                     .IsSorted = False
-                    .SetDataSource(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.LockType, True, 0, eAddInType.None, "", ""),
+                    .SetDataSource(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.LockType, True, 0, eAddInType.Unbekannt, "", ""),
                                           _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.LockType),
                                           _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.LockType))
                     .Refresh()
@@ -151,13 +151,13 @@ Public Class frmEditLockStatus
 
                 ' Add any initialization after the InitializeComponent() call.
 
-                _App.NetObjects.LockItems.Clear_GUID_Items(eLockEntity.Element)
+                _App.NetObjects.LockItems.Clear_GUID_Items(eLockEntity.Beobachtungen)
                 ' These clears run on the clsApplication made by the field initialiser, before a
                 ' caller can assign Application, and they empty all four entity lists whatever
                 ' ID_Entity is later set to.
-                _App.NetObjects.LockItems.Clear_GUID_Items(eLockEntity.Korrespondence)
-                _App.NetObjects.LockItems.Clear_GUID_Items(eLockEntity.Maßnahme)
-                _App.NetObjects.LockItems.Clear_GUID_Items(eLockEntity.Information)
+                _App.NetObjects.LockItems.Clear_GUID_Items(eLockEntity.OrteUndGebiete)
+                _App.NetObjects.LockItems.Clear_GUID_Items(eLockEntity.Beobachter)
+                _App.NetObjects.LockItems.Clear_GUID_Items(eLockEntity.Herkunft)
 
                 _App.NetObjects.ComboBoxDatasets.Refresh(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.LockType)
 

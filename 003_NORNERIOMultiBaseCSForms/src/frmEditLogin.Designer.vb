@@ -53,11 +53,11 @@ Partial Class frmEditLogin
         Me.txtNew2.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtNew2.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtNew2.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtNew2.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.none
+        Me.txtNew2.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtNew2.ButtonTabStop = False
         Me.txtNew2.ButtonToolTip = ""
         Me.txtNew2.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtNew2.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.No
+        Me.txtNew2.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtNew2.ContextMenuInt = Nothing
         Me.txtNew2.DisplayMember = ""
         Me.txtNew2.DisplayText = ""
@@ -97,7 +97,7 @@ Partial Class frmEditLogin
         Me.txtNew2.TextBackColor = System.Drawing.Color.White
         Me.txtNew2.TextColor = System.Drawing.Color.Black
         Me.txtNew2.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtNew2.Type = NORNERIO.Standard.Controls.Eingabe.eType.PWD_Text_Editable
+        Me.txtNew2.Type = NORNERIO.Standard.Controls.Eingabe.eType.Password
         Me.txtNew2.Value = ""
         Me.txtNew2.ValueMember = ""
         '
@@ -109,11 +109,11 @@ Partial Class frmEditLogin
         Me.txtNew1.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtNew1.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtNew1.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtNew1.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.none
+        Me.txtNew1.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtNew1.ButtonTabStop = False
         Me.txtNew1.ButtonToolTip = ""
         Me.txtNew1.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtNew1.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.No
+        Me.txtNew1.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtNew1.ContextMenuInt = Nothing
         Me.txtNew1.DisplayMember = ""
         Me.txtNew1.DisplayText = ""
@@ -153,7 +153,7 @@ Partial Class frmEditLogin
         Me.txtNew1.TextBackColor = System.Drawing.Color.White
         Me.txtNew1.TextColor = System.Drawing.Color.Black
         Me.txtNew1.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtNew1.Type = NORNERIO.Standard.Controls.Eingabe.eType.PWD_Text_Editable
+        Me.txtNew1.Type = NORNERIO.Standard.Controls.Eingabe.eType.Password
         Me.txtNew1.Value = ""
         Me.txtNew1.ValueMember = ""
         '
@@ -165,11 +165,11 @@ Partial Class frmEditLogin
         Me.txtOld.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtOld.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtOld.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtOld.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.none
+        Me.txtOld.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtOld.ButtonTabStop = False
         Me.txtOld.ButtonToolTip = ""
         Me.txtOld.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtOld.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.No
+        Me.txtOld.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtOld.ContextMenuInt = Nothing
         Me.txtOld.DisplayMember = ""
         Me.txtOld.DisplayText = ""
@@ -209,7 +209,7 @@ Partial Class frmEditLogin
         Me.txtOld.TextBackColor = System.Drawing.Color.White
         Me.txtOld.TextColor = System.Drawing.Color.Black
         Me.txtOld.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtOld.Type = NORNERIO.Standard.Controls.Eingabe.eType.PWD_Text_Editable
+        Me.txtOld.Type = NORNERIO.Standard.Controls.Eingabe.eType.Password
         Me.txtOld.Value = ""
         Me.txtOld.ValueMember = ""
         '

@@ -89,7 +89,7 @@ Public Class frmEditLogin
 
     Private Sub FormFooter_HelpButtonClick() Handles FormFooter.HelpButtonClick
         Try
-            _App.System.ShowHelp(clsEnums.eHelpContext.frmEditLogin, "")
+            _App.System.ShowHelp(clsEnums.eHelpContext.Benutzerverwaltung, "")
         Catch exc As Exception
             _App.AddErrorLog(exc.Message, cErrorSource, cErrorModul, "FormFooter_HelpButtonClick", 0, 0, "", False)
         End Try
@@ -100,7 +100,7 @@ Public Class frmEditLogin
     ''' </summary>
     Private Sub frmEditLogin_HelpButtonClicked(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles MyBase.HelpButtonClicked
         Try
-            _App.System.ShowHelp(clsEnums.eHelpContext.frmEditLogin, "")
+            _App.System.ShowHelp(clsEnums.eHelpContext.Benutzerverwaltung, "")
         Catch exc As Exception
             _App.AddErrorLog(exc.Message, cErrorSource, cErrorModul, "frmEditLogin_HelpButtonClicked", 0, 0, "", False)
         End Try

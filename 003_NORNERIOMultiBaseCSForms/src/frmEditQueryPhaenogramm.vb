@@ -96,9 +96,9 @@ Public Class frmEditQueryPhaenogramm
                     ' A new GUID is made on each read, so two reads give two distinct items.
                     .GUID_Item = clsGlobalFunctions.FormatGUID_Std(Guid.NewGuid.ToString)
                     .FieldName = cboSuchfeld.Text
-                    .FilterType = clsFilterFields.eFilterType.Phaenogrammdaten
+                    .FilterType = BaseClasses.clsFilterFields.eFilterType.Arten_Phänogramm
                     .FilterTypeText = "Phänogrammdaten"
-                    .DataType = eDataType.Text
+                    .DataType = eDataType.eText
                     .Relation = "="
                     .SearchValues.Clear()
                     .SearchValues.Add(Suchwert_Text)
@@ -211,9 +211,9 @@ Public Class frmEditQueryPhaenogramm
             ' The subquery restricts the species key of the table the caller's query filters:
             ' tblDaten for Taxa, tblArten for Strata.
             Select Case FilterEntity
-                Case eFilterEntity.Taxa
+                Case eFilterEntity.Beobachtungen
                     stbQuery.Append("(tblDaten.ID_Art IN ")
-                Case eFilterEntity.Strata
+                Case eFilterEntity.Arten
                     stbQuery.Append("(tblArten.ID_Art IN ")
             End Select
 

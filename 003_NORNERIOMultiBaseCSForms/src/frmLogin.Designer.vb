@@ -44,7 +44,7 @@ Partial Class frmLogin
         Me.KryptonPanel1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.KryptonPanel1.Location = New System.Drawing.Point(0, 0)
         Me.KryptonPanel1.Name = "KryptonPanel1"
-        Me.KryptonPanel1.PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.DateTimePickerBackground
+        Me.KryptonPanel1.PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.PanelClient
         Me.KryptonPanel1.Size = New System.Drawing.Size(405, 153)
         Me.KryptonPanel1.TabIndex = 12
         '
@@ -83,11 +83,11 @@ Partial Class frmLogin
         Me.cboUserName.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboUserName.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboUserName.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboUserName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.KeinButton
+        Me.cboUserName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboUserName.ButtonTabStop = False
         Me.cboUserName.ButtonToolTip = ""
         Me.cboUserName.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboUserName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.NotReadRowState
+        Me.cboUserName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboUserName.ContextMenuInt = Nothing
         Me.cboUserName.DisplayMember = ""
         Me.cboUserName.DisplayText = ""
@@ -125,7 +125,7 @@ Partial Class frmLogin
         Me.cboUserName.TextBackColor = System.Drawing.Color.White
         Me.cboUserName.TextColor = System.Drawing.Color.Black
         Me.cboUserName.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboUserName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.cboUserName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.cboUserName.Value = ""
         Me.cboUserName.ValueMember = ""
         '
@@ -137,11 +137,11 @@ Partial Class frmLogin
         Me.txtPassword.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtPassword.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtPassword.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtPassword.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.KeinButton
+        Me.txtPassword.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtPassword.ButtonTabStop = False
         Me.txtPassword.ButtonToolTip = ""
         Me.txtPassword.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtPassword.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.NotReadRowState
+        Me.txtPassword.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtPassword.ContextMenuInt = Nothing
         Me.txtPassword.DisplayMember = ""
         Me.txtPassword.DisplayText = ""

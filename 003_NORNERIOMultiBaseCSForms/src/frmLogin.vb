@@ -68,7 +68,7 @@ Public Class frmLogin
 
         With cboUserName
             .Clear()
-            .Type = Eingabe.eType.Text
+            .Type = Eingabe.eType.Textbox
             .Value = WindowsUser.GetCurrentUserName
         End With
     End Sub
@@ -108,7 +108,7 @@ Public Class frmLogin
                 LastUserFound = "Admin"
             End If
 
-            cboUserName.Type = Eingabe.eType.Picklist
+            cboUserName.Type = Eingabe.eType.DropDownList
             cboUserName.Value = LastUserFound
 
             txtPassword.Value = ""
@@ -118,7 +118,7 @@ Public Class frmLogin
             ' saved name.
             LastUser = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "LastUserName", "Admin")
 
-            cboUserName.Type = Eingabe.eType.Text
+            cboUserName.Type = Eingabe.eType.Textbox
             cboUserName.Value = LastUser
             cboUserName.Focus()
         End If
@@ -192,7 +192,7 @@ Public Class frmLogin
     Private Sub frmLogin_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
         ' Focus is set again here because Focus calls made before the form is visible do not take
         ' effect.
-        If cboUserName.Type = Eingabe.eType.Picklist Then
+        If cboUserName.Type = Eingabe.eType.DropDownList Then
             txtPassword.Focus()
         Else
             cboUserName.Focus()

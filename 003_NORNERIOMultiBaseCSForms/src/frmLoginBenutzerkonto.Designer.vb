@@ -101,11 +101,11 @@ Partial Class frmLoginBenutzerkonto
         Me.txtUserName.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtUserName.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtUserName.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtUserName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.FolderOpen
+        Me.txtUserName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtUserName.ButtonTabStop = False
         Me.txtUserName.ButtonToolTip = ""
         Me.txtUserName.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtUserName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.None_definiert
+        Me.txtUserName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtUserName.ContextMenuInt = Nothing
         Me.txtUserName.DisplayMember = ""
         Me.txtUserName.DisplayText = ""
@@ -147,7 +147,7 @@ Partial Class frmLoginBenutzerkonto
         Me.txtUserName.TextColor = System.Drawing.Color.Black
         Me.txtUserName.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtUserName.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtUserName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtUserName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtUserName.Value = ""
         Me.txtUserName.ValueMember = ""
         '
@@ -159,11 +159,11 @@ Partial Class frmLoginBenutzerkonto
         Me.txtPassword.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtPassword.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtPassword.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtPassword.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.FolderOpen
+        Me.txtPassword.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtPassword.ButtonTabStop = False
         Me.txtPassword.ButtonToolTip = ""
         Me.txtPassword.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtPassword.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.None_definiert
+        Me.txtPassword.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtPassword.ContextMenuInt = Nothing
         Me.txtPassword.DisplayMember = ""
         Me.txtPassword.DisplayText = ""
@@ -205,7 +205,7 @@ Partial Class frmLoginBenutzerkonto
         Me.txtPassword.TextColor = System.Drawing.Color.Black
         Me.txtPassword.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtPassword.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtPassword.Type = NORNERIO.Standard.Controls.Eingabe.eType.Passwort
+        Me.txtPassword.Type = NORNERIO.Standard.Controls.Eingabe.eType.Password
         Me.txtPassword.Value = ""
         Me.txtPassword.ValueMember = ""
         '

@@ -107,7 +107,7 @@ Public Class clsBatBaseKarten
 
             ' The GUID is normalised first, so the same GUID written differently is still
             ' recognised as already queued.
-            GUID_Daten = clsGlobalFunctions.FormatGUID_Std(GUID_Daten)
+            GUID_Daten = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.FormatGUID_Std(GUID_Daten)
 
             Dim strTemp As String = oReg.Get34uAppSetting(_App.Version.AppTitle, "BatBaseDruckStapel", "")
             Dim strArray() As String = strTemp.Split("|"c)
@@ -141,7 +141,7 @@ Public Class clsBatBaseKarten
 
             If GUID_Daten.Trim = "" Then Return False
 
-            GUID_Daten = clsGlobalFunctions.FormatGUID_Std(GUID_Daten)
+            GUID_Daten = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.FormatGUID_Std(GUID_Daten)
 
             Dim strTemp As String = oReg.Get34uAppSetting(_App.Version.AppTitle, "BatBaseDruckStapel", "")
             Dim strArray() As String = strTemp.Split("|"c)
@@ -401,14 +401,14 @@ Public Class clsBatBaseKarten
         Try
 
             ' Get pointer to the right Beringung data
-            If clsGlobalFunctions.GUID_Equal(oBeringungen.Beringung_Data.GUID_Daten, GUID_Daten) Then
+            If NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.GUID_Equal(oBeringungen.Beringung_Data.GUID_Daten, GUID_Daten) Then
 
                 oBeringung = oBeringungen.Beringung_Data
 
             Else
 
                 For intWied As Integer = 0 To oBeringungen.Wiederfunde_Count - 1
-                    If clsGlobalFunctions.GUID_Equal(oBeringungen.Wiederfund_Data(intWied).GUID_Daten, GUID_Daten) Then
+                    If NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.GUID_Equal(oBeringungen.Wiederfund_Data(intWied).GUID_Daten, GUID_Daten) Then
                         oBeringung = oBeringungen.Wiederfund_Data(intWied)
                         intWiedNum = intWied + 1
                     End If

@@ -228,9 +228,9 @@ Public Class clsDataFunctions
                 End If
 
                 If oSB.ToString = "" Then
-                    oSB.Append(clsGlobalFunctions.FormatGUID(GUID_Daten.Trim, _App.Database.OLEDBConnection, ",", True))
+                    oSB.Append(NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.FormatGUID(GUID_Daten.Trim, _App.Database.OLEDBConnection, ",", True))
                 Else
-                    oSB.Append("," & clsGlobalFunctions.FormatGUID(GUID_Daten.Trim, _App.Database.OLEDBConnection, ",", True))
+                    oSB.Append("," & NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.FormatGUID(GUID_Daten.Trim, _App.Database.OLEDBConnection, ",", True))
                 End If
 
                 If oSB.ToString.Length > 3200 Then
@@ -276,18 +276,18 @@ Public Class clsDataFunctions
 
                 ' A pair of (0, 0) counts as "no position", while a single nonzero coordinate
                 ' is enough. Progress advances once per returned row either way.
-                If clsGlobalFunctions.NZ(al_Row.Item("xWGS84"), 0) <> 0 Or clsGlobalFunctions.NZ(al_Row.Item("yWGS84"), 0) <> 0 Then
+                If NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(al_Row.Item("xWGS84"), 0) <> 0 Or NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(al_Row.Item("yWGS84"), 0) <> 0 Then
                     Dim oFundpunkt As New clsFundpunkt
                     ' 4326 is the EPSG code for WGS 84.
-                    oFundpunkt.SetNewFundpunkt(clsGlobalFunctions.NZ(al_Row.Item("xWGS84"), 0), clsGlobalFunctions.NZ(al_Row.Item("yWGS84"), 0), 4326)
+                    oFundpunkt.SetNewFundpunkt(NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(al_Row.Item("xWGS84"), 0), NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(al_Row.Item("yWGS84"), 0), 4326)
 
                     'Falls bereits enthalten die Punkte überspringen
-                    If oFundpunkt.TK25Raster <> clsGlobalFunctions.NZ(al_Row.Item("MTB"), 0) Or oFundpunkt.TK25Quadrant <> clsGlobalFunctions.NZ(al_Row.Item("MTBQ"), 0) Then
+                    If oFundpunkt.TK25Raster <> NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(al_Row.Item("MTB"), 0) Or oFundpunkt.TK25Quadrant <> NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(al_Row.Item("MTBQ"), 0) Then
 
                         ' Only rows whose stored MTB or MTBQ differ from the computed values
                         ' are written. Date_Changed is formatted for the connection's SQL
                         ' dialect.
-                        Dim Raster As String = "UPDATE tblDaten SET MTB=" & oFundpunkt.TK25Raster & ",MTBQ=" & oFundpunkt.TK25Quadrant & ",Date_Changed=" & clsGlobalFunctions.FormatDate(Now, _App.Database.OLEDBConnection, False, False) & " WHERE ID_Daten=" & clsGlobalFunctions.NZ(al_Row.Item("ID_Daten"), 0)
+                        Dim Raster As String = "UPDATE tblDaten SET MTB=" & oFundpunkt.TK25Raster & ",MTBQ=" & oFundpunkt.TK25Quadrant & ",Date_Changed=" & NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.FormatDate(Now, _App.Database.OLEDBConnection, False, False) & " WHERE ID_Daten=" & NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(al_Row.Item("ID_Daten"), 0)
                         _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, Raster, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
                     End If
 
@@ -445,7 +445,7 @@ Public Class clsDataFunctions
 
                 If .Store = True Then
                     'Erfolgreich gespeichert
-                    sTempGUID_Ort = clsGlobalFunctions.FormatGUID_Std(.GUID_Ort)
+                    sTempGUID_Ort = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.FormatGUID_Std(.GUID_Ort)
                     _HashTable_Orte.Add(sKeyOrte, sTempGUID_Ort)
                     ' The Remove comes first because Hashtable.Add throws on an existing key.
                     _HashTable_Details.Remove(sTempGUID_Ort)

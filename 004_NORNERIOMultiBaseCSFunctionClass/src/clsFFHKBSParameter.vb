@@ -310,17 +310,17 @@ Public Class clsFFHKBSParameter
             ' Exactly one row is required. With none the criterion texts stay empty, but the
             ' rating is still queried.
             If tmpData_Kriterium.Tables(0).Rows.Count = 1 Then
-                _Kriterium = clsGlobalFunctions.NZ(tmpData_Kriterium.Tables(0).Rows(0).Item("Kriterium"), "")
-                _Kriterium_Info = clsGlobalFunctions.NZ(tmpData_Kriterium.Tables(0).Rows(0).Item("Kriterium_Info"), "")
-                _Einheit = clsGlobalFunctions.NZ(tmpData_Kriterium.Tables(0).Rows(0).Item("Einheit"), "")
-                _A = clsGlobalFunctions.NZ(tmpData_Kriterium.Tables(0).Rows(0).Item("A"), "")
-                _B = clsGlobalFunctions.NZ(tmpData_Kriterium.Tables(0).Rows(0).Item("B"), "")
-                _C = clsGlobalFunctions.NZ(tmpData_Kriterium.Tables(0).Rows(0).Item("C"), "")
+                _Kriterium = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(tmpData_Kriterium.Tables(0).Rows(0).Item("Kriterium"), "")
+                _Kriterium_Info = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(tmpData_Kriterium.Tables(0).Rows(0).Item("Kriterium_Info"), "")
+                _Einheit = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(tmpData_Kriterium.Tables(0).Rows(0).Item("Einheit"), "")
+                _A = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(tmpData_Kriterium.Tables(0).Rows(0).Item("A"), "")
+                _B = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(tmpData_Kriterium.Tables(0).Rows(0).Item("B"), "")
+                _C = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(tmpData_Kriterium.Tables(0).Rows(0).Item("C"), "")
 
                 ' The returned table's columns are checked first because DataRow.Item throws an
                 ' ArgumentException for a missing column.
                 If tmpData_Kriterium.Tables(0).Columns.Contains("ID_KBSGruppe") = True Then 'Testweise nicht vorhandene Spalte abfangen
-                    _ID_KBSGroup = clsGlobalFunctions.NZ(tmpData_Kriterium.Tables(0).Rows(0).Item("ID_KBSGruppe"), CInt(0))
+                    _ID_KBSGroup = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(tmpData_Kriterium.Tables(0).Rows(0).Item("ID_KBSGruppe"), CInt(0))
                 Else
                     _ID_KBSGroup = 0
                 End If
@@ -332,20 +332,20 @@ Public Class clsFFHKBSParameter
                 ' Flag_Zeitraum separates period ratings (1 or -1) from single-year ratings, so
                 ' the same Jahr can hold both kinds. When the flag is set, Jahr is the period end
                 ' year computed by clsFFHKBSParameters.
-                tmpData_Value = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT * FROM tblFFHBewertung WHERE GUID_Ort=" & clsGlobalFunctions.FormatGUID(_GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND ID_Art=" & _ID_Art & " AND ID_KBS=" & _ID_KBS & " AND Jahr=" & _Jahr & " AND Flag_Zeitraum IN (1,-1) AND Bewertung IN (1,2,3)", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction)
+                tmpData_Value = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT * FROM tblFFHBewertung WHERE GUID_Ort=" & NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.FormatGUID(_GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND ID_Art=" & _ID_Art & " AND ID_KBS=" & _ID_KBS & " AND Jahr=" & _Jahr & " AND Flag_Zeitraum IN (1,-1) AND Bewertung IN (1,2,3)", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction)
             Else
-                tmpData_Value = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT * FROM tblFFHBewertung WHERE GUID_Ort=" & clsGlobalFunctions.FormatGUID(_GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND ID_Art=" & _ID_Art & " AND ID_KBS=" & _ID_KBS & " AND Jahr=" & _Jahr & " AND NOT Flag_Zeitraum IN (1,-1) AND Bewertung IN (1,2,3)", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction)
+                tmpData_Value = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT * FROM tblFFHBewertung WHERE GUID_Ort=" & NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.FormatGUID(_GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND ID_Art=" & _ID_Art & " AND ID_KBS=" & _ID_KBS & " AND Jahr=" & _Jahr & " AND NOT Flag_Zeitraum IN (1,-1) AND Bewertung IN (1,2,3)", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction)
             End If
 
             ' Only a unique match is used. Zero or several rows leave Value 0, so duplicate
             ' ratings read as unrated.
             If tmpData_Value.Tables(0).Rows.Count = 1 Then
-                _Value = clsGlobalFunctions.NZ(tmpData_Value.Tables(0).Rows(0).Item("Bewertung"), CInt(0))
-                _ValueDetail = clsGlobalFunctions.NZ(tmpData_Value.Tables(0).Rows(0).Item("Wert"), "")
+                _Value = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(tmpData_Value.Tables(0).Rows(0).Item("Bewertung"), CInt(0))
+                _ValueDetail = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(tmpData_Value.Tables(0).Rows(0).Item("Wert"), "")
                 ' ToString turns DBNull into an empty string before NZ sees it.
-                _GUID_Bewertung = clsGlobalFunctions.NZ(tmpData_Value.Tables(0).Rows(0).Item("GUID_Bewertung").ToString, "")
-                _GUID_User = clsGlobalFunctions.NZ(tmpData_Value.Tables(0).Rows(0).Item("GUID_User").ToString, "")
-                _GUID_Beobachter = clsGlobalFunctions.NZ(tmpData_Value.Tables(0).Rows(0).Item("GUID_Beobachter").ToString, "")
+                _GUID_Bewertung = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(tmpData_Value.Tables(0).Rows(0).Item("GUID_Bewertung").ToString, "")
+                _GUID_User = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(tmpData_Value.Tables(0).Rows(0).Item("GUID_User").ToString, "")
+                _GUID_Beobachter = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(tmpData_Value.Tables(0).Rows(0).Item("GUID_Beobachter").ToString, "")
             End If
 
         Catch ex As Exception

@@ -143,7 +143,7 @@ Public Class clsReplaceUnicode
                 For Each dRow As DataRow In DataSet.Tables(0).Rows
                     ' A rule is taken only when both the old and the new character are filled;
                     ' half-filled rows are skipped.
-                    If clsGlobalFunctions.NZ(dRow("Chr_Old").ToString, "") <> "" And clsGlobalFunctions.NZ(dRow("Chr_New").ToString, "") <> "" Then
+                    If NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(dRow("Chr_Old").ToString, "") <> "" And NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(dRow("Chr_New").ToString, "") <> "" Then
                         _Replace.AddReplaceCharCode(dRow("Chr_Old"), dRow("Chr_New").ToString)
                     End If
                 Next

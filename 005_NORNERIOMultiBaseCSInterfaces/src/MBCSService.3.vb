@@ -44,7 +44,7 @@ Partial Public Class MBCSService
       Select Case oServiceItem.Application.Database.DBMS
         ' The empty case works as an allow-list. The SQL below is built only for these three
         ' systems, so any other DBMS must exit here.
-        Case Enums.eDBMS.MicrosoftSQLServer, Enums.eDBMS.OracleDB, Enums.eDBMS.MySQL
+        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eOracle, Enums.eDBMS.eMySQL
         Case Else
           'Nicht unterstützte Datenbank
           AddLog("DoWork_Werbeo_Export: DBMS wird nicht unterstützt", True, False)
@@ -81,7 +81,7 @@ Partial Public Class MBCSService
 
         'Beobachtungen ermitteln
         Select Case oServiceItem.Application.Database.DBMS
-          Case Enums.eDBMS.OracleDB
+          Case Enums.eDBMS.eOracle
             oSQL.Clear()
             ' The three dialects must return the same 500 rows in the same order. The batch size
             ' 500 also appears in the checks at the end of the pass and in the log message
@@ -97,14 +97,14 @@ Partial Public Class MBCSService
             ' subquery, so the 500 earliest changes are taken and not 500 arbitrary rows.
             oSQL.Append("WHERE ROWNUM < 501")
 
-          Case Enums.eDBMS.MySQL
+          Case Enums.eDBMS.eMySQL
             oSQL.Clear()
             oSQL.Append("SELECT GUID_Daten AS GUID_Daten, Date_Changed AS Date_Changed FROM tblDaten WHERE ")
             oSQL.Append("Date_Changed > " & clsGlobalFunctions.FormatDate(dThisTimer, oServiceItem.Application.Database.OLEDBConnection, False))
             If oServiceItem.Werbeo_Export_Filter.Trim <> "" Then oSQL.Append(" AND (" & oServiceItem.Werbeo_Export_Filter.Trim & ") ")
             oSQL.Append("ORDER BY Date_Changed LIMIT 500")
 
-          Case Enums.eDBMS.MicrosoftSQLServer
+          Case Enums.eDBMS.eSQLServer
             oSQL.Clear()
             oSQL.Append("SELECT TOP 500 GUID_Daten AS GUID_Daten, Date_Changed AS Date_Changed FROM tblDaten WHERE ")
             oSQL.Append("Date_Changed > " & clsGlobalFunctions.FormatDate(dThisTimer, oServiceItem.Application.Database.OLEDBConnection, False))
@@ -283,7 +283,7 @@ Partial Public Class MBCSService
 
       'Datenbanktyp ermitteln
       Select Case oServiceItem.Application.Database.DBMS
-        Case Enums.eDBMS.MicrosoftSQLServer, Enums.eDBMS.OracleDB, Enums.eDBMS.MySQL
+        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eOracle, Enums.eDBMS.eMySQL
         Case Else
           'Nicht unterstützte Datenbank
           AddLog("DoWork_Werbeo_Import: DBMS wird nicht unterstützt", True, False)
@@ -390,7 +390,7 @@ Partial Public Class MBCSService
 
       'Datenbanktyp ermitteln
       Select Case oServiceItem.Application.Database.DBMS
-        Case Enums.eDBMS.MicrosoftSQLServer, Enums.eDBMS.OracleDB, Enums.eDBMS.MySQL
+        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eOracle, Enums.eDBMS.eMySQL
         Case Else
           'Nicht unterstützte Datenbank
           AddLog("DoWork_Cloud: DBMS wird nicht unterstützt", True, False)

@@ -38,9 +38,9 @@ Partial Public Class MBCSService
       ' *** DBMS prüfen
       Select Case oServiceItem.Application.Database.DBMS
 
-        Case Enums.eDBMS.MS_SQLSERVER,
-             Enums.eDBMS.MS_SQLSERVER_CE,
-             Enums.eDBMS.POSTGRESQL
+        Case Enums.eDBMS.eSQLServer,
+             Enums.eDBMS.eSQLServerCompact,
+             Enums.eDBMS.ePostGreSQL
           ' *** OK
 
         Case Else

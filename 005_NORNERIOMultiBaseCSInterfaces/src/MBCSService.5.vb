@@ -31,9 +31,9 @@ Partial Public Class MBCSService
 			' the error log, and the method returns.
 			Select Case oServiceItem.Application.Database.DBMS
 
-				Case eDBMS.MsSQLCe
-				Case eDBMS.MSSQLServer
-				Case eDBMS.Postgres
+				Case eDBMS.eSQLServerCompact
+				Case eDBMS.eSQLServer
+				Case eDBMS.ePostGreSQL
 				Case Else
 					AddLog("DoWork_WorkItems: DBMS wird nicht unterstützt", True)
 					AddLog("Error: DoWork_WorkItems: DBMS wird nicht unterstützt", True, True)

@@ -24,11 +24,11 @@ Partial Public Class MBCSService
       ' general and 0 SQL Server statements give 3, so the block runs.
       i_Anzahl = _Datenpflege.Count
       Select Case oServiceItem.Application.Database.DBMS
-        Case eDBMS.ACCESS
+        Case eDBMS.eAccess
           i_Anzahl += _Datenpflege_Acc.Count
-        Case eDBMS.Oracle
+        Case eDBMS.eOracle
           i_Anzahl += _Datenpflege_Oracle.Count
-        Case eDBMS.SQLServer
+        Case eDBMS.eSQLServer
           i_Anzahl += _Datenpflege_SQL.Count
       End Select
       If i_Anzahl > 0 Then
@@ -50,7 +50,7 @@ Partial Public Class MBCSService
         ' The dialect list that actually runs is chosen from the DBMS reported for the open
         ' connection, not from the configured value used for the count above.
         Select Case oServiceItem.Application.NetObjects.Access.DBMS(oServiceItem.Application.Database.OLEDBConnection)
-          Case eDBMS.ACCESS
+          Case eDBMS.eAccess
             For Each s_Update In _Datenpflege_Acc
               Try
                 oServiceItem.Application.NetObjects.Access.Execute(oServiceItem.Application.Database.OLEDBConnection, s_Update, oServiceItem.DataBase_Timeout, oServiceItem.Application.Database.OLEDBTransaction)
@@ -60,7 +60,7 @@ Partial Public Class MBCSService
                 AddLog($"Datenpflege (Service-Intern) (Error): {s_Update}{vbNewLine}{ex.Message}", , True)
               End Try
             Next
-          Case eDBMS.Oracle
+          Case eDBMS.eOracle
             For Each s_Update In _Datenpflege_Oracle
               Try
                 oServiceItem.Application.NetObjects.Access.Execute(oServiceItem.Application.Database.OLEDBConnection, s_Update, oServiceItem.DataBase_Timeout, oServiceItem.Application.Database.OLEDBTransaction)
@@ -70,7 +70,7 @@ Partial Public Class MBCSService
                 AddLog($"Datenpflege (Service-Intern) (Error): {s_Update}{vbNewLine}{ex.Message}", , True)
               End Try
             Next
-          Case eDBMS.SQLServer
+          Case eDBMS.eSQLServer
             For Each s_Update In _Datenpflege_SQL
               Try
                 oServiceItem.Application.NetObjects.Access.Execute(oServiceItem.Application.Database.OLEDBConnection, s_Update, oServiceItem.DataBase_Timeout, oServiceItem.Application.Database.OLEDBTransaction)
@@ -164,7 +164,7 @@ Partial Public Class MBCSService
         ' The DBMS check only applies when the transfer is enabled. Access is rejected for this
         ' step.
         Select Case oServiceItem.Application.Database.DBMS
-          Case eDBMS.Oracle, eDBMS.SQLServer, eDBMS.SQLServerCE
+          Case eDBMS.eOracle, eDBMS.eSQLServer, eDBMS.eSQLServerCompact
             ' OK
           Case Else
             AddLog("DoWork_DatenTransfer: DBMS wird nicht unterstützt", True, False)
@@ -217,7 +217,7 @@ Partial Public Class MBCSService
       If _CancelRequested Then Exit Sub
       If oServiceItem.DoWork_DatenTransferTransponiert Then
         Select Case oServiceItem.Application.Database.DBMS
-          Case eDBMS.Oracle, eDBMS.SQLServer, eDBMS.SQLServerCE
+          Case eDBMS.eOracle, eDBMS.eSQLServer, eDBMS.eSQLServerCompact
             ' OK
           Case Else
             AddLog("DoWork_DatenTransferTransponiert: DBMS wird nicht unterstützt", True, False)
@@ -239,11 +239,11 @@ Partial Public Class MBCSService
             ' Only SQL Server CE uses the configured schema. For SQL Server and Oracle the table
             ' name stays unqualified.
             Select Case oServiceItem.Application.NetObjects.Access.DBMS(conn)
-              Case eDBMS.SQLServer
+              Case eDBMS.eSQLServer
                 Schemaname = ""
-              Case eDBMS.Oracle
+              Case eDBMS.eOracle
                 Schemaname = ""
-              Case eDBMS.SQLServerCE
+              Case eDBMS.eSQLServerCompact
                 Schemaname = oServiceItem.DatenTransferTransponiert_Schema
             End Select
             ' The schema is trimmed and given a trailing dot so it can be put straight in front of
@@ -329,7 +329,7 @@ Partial Public Class MBCSService
       ' The DBMS check covers both region modes. With neither flag set, the method does nothing.
       If oServiceItem.DoWork_DatenRegionen Or oServiceItem.DoWork_DatenRegionen_Bundesland Then
         Select Case oServiceItem.Application.Database.DBMS
-          Case eDBMS.Oracle, eDBMS.SQLServer, eDBMS.SQLServerCE
+          Case eDBMS.eOracle, eDBMS.eSQLServer, eDBMS.eSQLServerCompact
             ' OK
           Case Else
             AddLog("DoWork_DatenRegionen: DBMS wird nicht unterstützt", True, False)

@@ -32,7 +32,7 @@ Partial Public Class MBCSService
             If _CancelRequested Then Exit Sub
 
             If Not oServiceItem.DoWork_Backup Then Exit Sub
-            If oServiceItem.Application.Database.DBMS <> Enums.eDBMS.SQL_Server Then Exit Sub
+            If oServiceItem.Application.Database.DBMS <> Enums.eDBMS.eSQLServer Then Exit Sub
 
             If Not System.IO.Directory.Exists(oServiceItem.BackupPath) Then
                 AddLog("DoWork: Backup")

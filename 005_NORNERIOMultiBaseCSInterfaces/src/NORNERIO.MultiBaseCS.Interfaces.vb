@@ -128,7 +128,7 @@ Public Class clsMapping_EURing
 
 
 			' This list is read once and reused by the third pass.
-			RegionMappingsEuring = _App.NetObjects.Functions.MappingRegionen_Get(_App, GUID_Ort, clsEnums.eRegionTyp.Euring, False)
+			RegionMappingsEuring = _App.NetObjects.Functions.MappingRegionen_Get(_App, GUID_Ort, clsEnums.eRegionTyp.EuringRegion, False)
 
 			'Place Codes der Sprache 'EURING' ermitteln
 			For i = 0 To RegionMappingsEuring.Count - 1
@@ -402,8 +402,8 @@ Public Class clsMapping_EURing
 
 			' Only "M" and "F" are mapped, and the comparison is an exact dictionary key match.
 			' Any other text, including "m" or "U", gives Undefiniert.
-			_Mapping_Geschlecht.Add("M", clsEnums.eGeschlecht.Männchen)
-			_Mapping_Geschlecht.Add("F", clsEnums.eGeschlecht.Weibchen)
+			_Mapping_Geschlecht.Add("M", clsEnums.eGeschlecht.Maennlich)
+			_Mapping_Geschlecht.Add("F", clsEnums.eGeschlecht.Weiblich)
 
 
 			'Toleranz
@@ -641,7 +641,7 @@ Public Class clsMapping_EURing
 	'Get_ID_Geschlecht
 	'==================================================================================================================================================================================================================================
 	Public Function Get_ID_Geschlecht(Geschlecht_Euring As String) As clsEnums.eGeschlecht
-		Dim ID_Geschlecht As clsEnums.eGeschlecht = clsEnums.eGeschlecht.Undefiniert
+		Dim ID_Geschlecht As clsEnums.eGeschlecht = clsEnums.eGeschlecht.Unbekannt
 
 		Try
 
@@ -654,7 +654,7 @@ Public Class clsMapping_EURing
 
 		Catch ex As Exception
 
-			Return clsEnums.eGeschlecht.Undefiniert
+			Return clsEnums.eGeschlecht.Unbekannt
 
 		End Try
 

@@ -553,12 +553,12 @@ Public Class clsCheck_DataPDF
       If lVerwend = 0 Then
         sVerwendung = "keine Angabe"
       Else
-        sVerwendung = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.palZeigeVerwendung, lVerwend, clsEnums.eSprache.Deutsch)
+        sVerwendung = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.palZeigeVerwendung, lVerwend, clsEnums.eSprache.German)
       End If
       If lHerausgabe = 0 Then
         sHerausgabe = "keine Angabe"
       Else
-        sHerausgabe = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.palZeigeHerausgabe, lHerausgabe, clsEnums.eSprache.Deutsch)
+        sHerausgabe = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.palZeigeHerausgabe, lHerausgabe, clsEnums.eSprache.German)
       End If
 
       If sVerwendung.Trim = "" Then sVerwendung = "ID_Verwendung: " & lVerwend
@@ -700,7 +700,7 @@ Public Class clsCheck_DataPDF
       If aKeyValuePair.Key = 0 Then
         sText = "keine Angabe"
       Else
-        sText = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.palZeigeQualitaet, aKeyValuePair.Key, clsEnums.eSprache.Deutsch)
+        sText = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.palZeigeQualitaet, aKeyValuePair.Key, clsEnums.eSprache.German)
       End If
 
       If sText.Trim = "" Then sText = "ID_Qualitaet: " & aKeyValuePair.Key

@@ -322,11 +322,11 @@ Partial Public Class clsCheck_MBCS
 			End If
 
 			'find rows
-			aRows = _Dataset.Tables("tblGeometrie").Select("GUID_Ort='" & FormatGUID_DataTable(Value, Standard.BaseClasses.Enums.eDBMS.MySQLServer) & "'")
+			aRows = _Dataset.Tables("tblGeometrie").Select("GUID_Ort='" & FormatGUID_DataTable(Value, Standard.BaseClasses.Enums.eDBMS.eMySQL) & "'")
 			' The GUID is tried in the MySQL format first and then in the SQL Server CE format, so
 			' a row written in either format is found. Anything other than exactly one geometry
 			' row ends the check.
-			If aRows.Length <> 1 Then aRows = _Dataset.Tables("tblGeometrie").Select("GUID_Ort='" & FormatGUID_DataTable(Value, Standard.BaseClasses.Enums.eDBMS.SQLServerCE) & "'")
+			If aRows.Length <> 1 Then aRows = _Dataset.Tables("tblGeometrie").Select("GUID_Ort='" & FormatGUID_DataTable(Value, Standard.BaseClasses.Enums.eDBMS.eSQLServerCompact) & "'")
 			If aRows.Length <> 1 Then
 				Exit Sub
 			End If
@@ -610,8 +610,8 @@ Partial Public Class clsCheck_MBCS
 			If IsGUID(Value) = False Then
 				Exit Sub
 			End If
-			aRows = _Dataset.Tables("tblGeometrie").Select("GUID_Ort='" & FormatGUID_DataTable(Value, Standard.BaseClasses.Enums.eDBMS.MySQLServer) & "'")
-			If aRows.Length <> 1 Then aRows = _Dataset.Tables("tblGeometrie").Select("GUID_Ort='" & FormatGUID_DataTable(Value, Standard.BaseClasses.Enums.eDBMS.SQLServerCE) & "'")
+			aRows = _Dataset.Tables("tblGeometrie").Select("GUID_Ort='" & FormatGUID_DataTable(Value, Standard.BaseClasses.Enums.eDBMS.eMySQL) & "'")
+			If aRows.Length <> 1 Then aRows = _Dataset.Tables("tblGeometrie").Select("GUID_Ort='" & FormatGUID_DataTable(Value, Standard.BaseClasses.Enums.eDBMS.eSQLServerCompact) & "'")
 			If aRows.Length <> 1 Then
 				Exit Sub
 			End If

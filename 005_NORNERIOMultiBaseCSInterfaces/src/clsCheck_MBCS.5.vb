@@ -165,11 +165,11 @@ Partial Public Class clsCheck_MBCS
         If IsCheckInternDataBase = True Then
             ' For any other DBMS, DataBaseName keeps its previous value.
             Select Case Application.Database.DBMS
-                Case Standard.BaseClasses.Enums.eDBMS.PostgreSQL
+                Case Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                     _CheckData.DataBaseName = "PostgreSQL: " & Application.Database.DataBaseNameWithInstanceWithoutPort
-                Case Standard.BaseClasses.Enums.eDBMS.Oracle
+                Case Standard.BaseClasses.Enums.eDBMS.eOracle
                     _CheckData.DataBaseName = "Oracle: " & Application.Database.DataBaseNameWithInstanceWithoutPort
-                Case Standard.BaseClasses.Enums.eDBMS.SQL_Server
+                Case Standard.BaseClasses.Enums.eDBMS.eSQLServer
                     _CheckData.DataBaseName = "SQL-Server: " & Application.Database.DataBaseNameWithInstanceWithoutPort
             End Select
         Else

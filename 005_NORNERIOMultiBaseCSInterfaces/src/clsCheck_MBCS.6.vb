@@ -31,7 +31,7 @@ Partial Public Class clsCheck_MBCS
         Dim AllowRemoveLockedItems As Boolean = False
 
         Select Case Application.Database.DBMS
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLServer, NORNERIO.Standard.BaseClasses.Enums.eDBMS.Postgres, NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer, NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
                 ' Locks are only collected on SQL Server, PostgreSQL and Oracle, and only for
                 ' users with AllowLockItems. Otherwise GUIDs_LockedItems is written back exactly
                 ' as it was loaded.

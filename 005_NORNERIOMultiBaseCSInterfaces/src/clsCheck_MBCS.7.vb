@@ -311,7 +311,7 @@ Partial Public Class clsCheck_MBCS
             ' SqlCe keeps the braces of the standard GUID form; the other database systems get
             ' the bare digits.
             Select Case Me.Application.Database.DBMS
-                Case Standard.BaseClasses.Enums.eDBMS.SqlCe
+                Case Standard.BaseClasses.Enums.eDBMS.eSQLServerCompact
                     FieldValue = "'" & FieldValue.Trim & "'"
 
                 Case Else

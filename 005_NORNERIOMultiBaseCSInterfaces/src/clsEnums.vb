@@ -2,6 +2,7 @@ Imports NORNERIO.MultiBaseCS.BaseClasses
 Imports NORNERIO.MultiBaseCS.BaseClasses.clsEnums
 
 Public Class clsEnums
+    Inherits NORNERIO.MultiBaseCS.BaseClasses.clsEnums
 
     ''' <summary>
     ''' Values start at 1, so a variable left at its default 0 holds no named format.

@@ -20,7 +20,7 @@ Partial Public Class clsExport
             Case clsEnums.eExportTypes.exp_xlsamt, clsEnums.eExportTypes.exp_xlsam
                 Select Case _App.Database.DBMS
 
-                    Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLLite
+                    Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLite
                         MessageBox.Show("Ein Export in den MultiBaseCS-Onlinespeicher aus einer MBCS-Datenbank ist nicht möglich.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         Return False
                 End Select
@@ -32,7 +32,7 @@ Partial Public Class clsExport
         ' the ExportZentralen flag set ahead of the master data wizard.
         Select Case _Type
 
-            Case clsEnums.eExportTypes.exp_DARWIN_CORE
+            Case clsEnums.eExportTypes.DarwinCore
 
                 Dim f As New frmAssiExportDarwinCore(_App)
                 With f
@@ -73,7 +73,7 @@ Partial Public Class clsExport
                 _FileName = Application.ShowSaveFileDialog("Bewertungsmerkmale (LRT) exportieren", cRegistryName, "ExportFile_" & _Type, "CSV-Dateien (*.csv)|*.csv", 1, ".csv", Now.ToString("yyyy-MM-dd") & "_KBS_Parameter_LRT.csv")
                 If _FileName.Trim = "" Then Return False Else Return True
 
-            Case clsEnums.eExportTypes.exp_MBCS_MultiBaseCS, clsEnums.eExportTypes.exp_xlsam
+            Case clsEnums.eExportTypes.MBCS_MultiBaseCS, clsEnums.eExportTypes.exp_xlsam
 
                 ' This is only ever set to True here, and in any other edition the existing
                 ' value is left as it was. It is set before the dialog opens, so it stays set
@@ -84,7 +84,7 @@ Partial Public Class clsExport
                 With f
 
                     Select Case _Type
-                        Case clsEnums.eExportTypes.exp_MBCS_MultiBaseCS
+                        Case clsEnums.eExportTypes.MBCS_MultiBaseCS
                             .MBCEExportModus = frmAssiExportMBCSMasterData.eMBCEExportModus.Zentralen
                         Case clsEnums.eExportTypes.exp_xlsam
                             .MBCEExportModus = frmAssiExportMBCSMasterData.eMBCEExportModus.Zentralen_Online
@@ -93,7 +93,7 @@ Partial Public Class clsExport
                     If .ShowDialog = DialogResult.OK Then
 
                         Select Case _Type
-                            Case clsEnums.eExportTypes.exp_MBCS_MultiBaseCS
+                            Case clsEnums.eExportTypes.MBCS_MultiBaseCS
                                 _FileName = .FileName
                                 ' GetExtension includes the leading dot, and trimming and
                                 ' lower-casing make "Export.MBCE" match ".mbce". The .mbce and
@@ -234,7 +234,7 @@ Partial Public Class clsExport
 
                 Return False
 
-            Case clsEnums.eExportTypes.exp_CSV_Wolf
+            Case clsEnums.eExportTypes.CSV_Wolf
 
                 Dim f As New frmAssiExportCSVWolf(_App)
                 With f
@@ -366,7 +366,7 @@ Partial Public Class clsExport
 
                 Return False
 
-            Case clsEnums.eExportTypes.exp_Shape_BatBase
+            Case clsEnums.eExportTypes.Shape_BatBase
 
                 Dim f As New frmAssiExportShape(_App)
                 With f
@@ -393,7 +393,7 @@ Partial Public Class clsExport
 
                 Return False
 
-            Case clsEnums.eExportTypes.exp_MDB_Bundeslandvorkommen
+            Case clsEnums.eExportTypes.MDB_Bundeslandvorkommen
 
                 Dim f As New frmAssiExportBundeslandvorkommen(_App)
                 With f
@@ -408,7 +408,7 @@ Partial Public Class clsExport
 
                 Return False
 
-            Case clsEnums.eExportTypes.exp_Shape_Beobachtungen, clsEnums.eExportTypes.exp_Shape_RaumBeo_Beobachtungen
+            Case clsEnums.eExportTypes.Shape_Beobachtungen, clsEnums.eExportTypes.exp_Shape_RaumBeo_Beobachtungen
 
                 ' The field list is rebuilt from scratch on every call, before the dialog
                 ' opens. A list edited in an earlier run is therefore not carried over, and
@@ -504,7 +504,7 @@ Partial Public Class clsExport
 
                 Return False
 
-            Case clsEnums.eExportTypes.exp_MDB_Beobachtungen
+            Case clsEnums.eExportTypes.MDB_Beobachtungen
 
                 ' These are the same flags as the shape observation list. The list is rebuilt
                 ' and replaced before the dialog opens, even if the user then cancels.
@@ -641,7 +641,7 @@ Partial Public Class clsExport
                     End If
                 End With
 
-            Case clsEnums.eExportTypes.exp_MDB_BatBase
+            Case clsEnums.eExportTypes.MDB_BatBase
 
                 Dim f As New frmAssiExportMDBBatBase(_App)
                 With f
@@ -1065,7 +1065,7 @@ Partial Public Class clsExport
 
             ' The wizard depends on the ExportType already set on the MBFiles settings.
             ' Observations use the shape wizard, and places and areas use the MBFiles wizard.
-            Case clsEnums.eExportTypes.exp_MBFiles
+            Case clsEnums.eExportTypes.MBFiles
                 Select Case Properties_Export_MBFiles.ExportType
                     Case clsExport_MBFiles_Properties.eExportType.Beobachtungen
 
@@ -1113,7 +1113,7 @@ Partial Public Class clsExport
                     End If
                 End With
 
-            Case clsEnums.eExportTypes.exp_REST_Naturgucker
+            Case clsEnums.eExportTypes.REST_Naturgucker
 
                 Dim f As New frmAssiExportNaturgucker(_App)
                 With f
@@ -1127,7 +1127,7 @@ Partial Public Class clsExport
                     End If
                 End With
 
-            Case clsEnums.eExportTypes.exp_REST_InSax
+            Case clsEnums.eExportTypes.REST_InSax
 
                 Dim f As New frmAssiExportInSax(_App)
                 With f
@@ -1143,7 +1143,7 @@ Partial Public Class clsExport
                     End If
                 End With
 
-            Case clsEnums.eExportTypes.exp_REST_Werbeo
+            Case clsEnums.eExportTypes.REST_Werbeo
 
                 Dim f As New frmAssiExportWerbeo(_App)
                 With f
@@ -1169,7 +1169,7 @@ Partial Public Class clsExport
                     End If
                 End With
 
-            Case clsEnums.eExportTypes.exp_REST_Batlas
+            Case clsEnums.eExportTypes.REST_Batlas
                 Dim f As New frmAssiExportBatlas(_App)
                 With f
                     .Application = _App
@@ -1185,7 +1185,7 @@ Partial Public Class clsExport
                     End If
                 End With
 
-            Case clsEnums.eExportTypes.exp_REST_Coleoweb
+            Case clsEnums.eExportTypes.REST_Coleoweb
 
                 Dim f As New frmAssiExportColeoweb(_App)
                 With f
@@ -1198,7 +1198,7 @@ Partial Public Class clsExport
                     End If
                 End With
 
-            Case clsEnums.eExportTypes.exp_REST_Ornitho
+            Case clsEnums.eExportTypes.REST_Ornitho
 
                 Dim f As New frmAssiExportOrnitho(_App)
                 With f

@@ -58,14 +58,14 @@ Partial Public Class clsExport
 					' klsMBCS_MultiBaseCS_Online_ET is not checked here and goes on to the
 					' file-name check in the Case Else branch.
 					Select Case _App.Database.DBMS
-						Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MBCS
+						Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServerCompact
 							MessageBox.Show("Ein Export in den MultiBaseCS-Onlinespeicher aus einer MBCS-Datenbank ist nicht möglich.",
 											_App.Version.AppTitle,
 											MessageBoxButtons.OK,
 											MessageBoxIcon.Exclamation)
 							Return False
 					End Select
-				Case BaseClasses.clsEnums.eExportTypes.klsBirdBase
+				Case BaseClasses.clsEnums.eExportTypes.BirdBase
 					With Properties_Export_BirdBase
 						Select Case .Export_Type
 							' The two ring subtypes write two files, so both
@@ -118,7 +118,7 @@ Partial Public Class clsExport
 							Return False
 						End If
 					End With
-				Case BaseClasses.clsEnums.eExportTypes.klsREST_Naturgucker
+				Case BaseClasses.clsEnums.eExportTypes.REST_Naturgucker
 					With Properties_Export_REST_Naturgucker
 						If .EMailAdresse.Trim = "" Then
 							MessageBox.Show("Es wurde keine E-Mail-Adresse festgelegt.",
@@ -138,7 +138,7 @@ Partial Public Class clsExport
 							Return False
 						End If
 					End With
-				Case BaseClasses.clsEnums.eExportTypes.klsREST_InSax
+				Case BaseClasses.clsEnums.eExportTypes.REST_InSax
 					With Properties_Export_REST_InSax
 						If .EMailAdresse.Trim = "" Then
 							MessageBox.Show("Es wurde keine E-Mail-Adresse festgelegt.",
@@ -156,7 +156,7 @@ Partial Public Class clsExport
 							Return False
 						End If
 					End With
-				Case BaseClasses.clsEnums.eExportTypes.klsREST_Werbeo
+				Case BaseClasses.clsEnums.eExportTypes.REST_Werbeo
 					With Properties_Export_REST_Werbeo
 						If .EMailAdresse.Trim = "" Then
 							MessageBox.Show("Es wurde keine E-Mail-Adresse festgelegt.",
@@ -174,7 +174,7 @@ Partial Public Class clsExport
 							Return False
 						End If
 					End With
-				Case BaseClasses.clsEnums.eExportTypes.klsREST_Batlas
+				Case BaseClasses.clsEnums.eExportTypes.REST_Batlas
 					With Properties_Export_REST_Batlas
 						If .Username.Trim = "" Then
 							MessageBox.Show("Es wurde kein Benutzername festgelegt.",
@@ -192,7 +192,7 @@ Partial Public Class clsExport
 							Return False
 						End If
 					End With
-				Case BaseClasses.clsEnums.eExportTypes.klsREST_Coleoweb
+				Case BaseClasses.clsEnums.eExportTypes.REST_Coleoweb
 					With Properties_Export_REST_Coleoweb
 						If .Benutzername.Trim = "" Then
 							MessageBox.Show("Es wurde kein Benutzername festgelegt.",
@@ -210,7 +210,7 @@ Partial Public Class clsExport
 							Return False
 						End If
 					End With
-				Case BaseClasses.clsEnums.eExportTypes.klsREST_Ornitho
+				Case BaseClasses.clsEnums.eExportTypes.REST_Ornitho
 					With Properties_Export_REST_Ornitho
 						If .EMailAdresse.Trim = "" Then
 							MessageBox.Show("Es wurde keine E-Mail-Adresse festgelegt.",
@@ -228,7 +228,7 @@ Partial Public Class clsExport
 							Return False
 						End If
 					End With
-				Case BaseClasses.clsEnums.eExportTypes.klsCSV_Wolf
+				Case BaseClasses.clsEnums.eExportTypes.CSV_Wolf
 					' This type is checked on ExportFolder and not on _FileName. Its start log
 					' still prints _FileName.
 					If Properties_Export_CSV_Wolf.ExportFolder.Trim = "" Then
@@ -309,16 +309,16 @@ Partial Public Class clsExport
 							' Geopackage layer.
 							Case BaseClasses.clsEnums.eExportTypes.klsSHP_Orte_und_Gebiete
 								'Hier wird normalerweise nichts gelöscht ...
-							Case BaseClasses.clsEnums.eExportTypes.klsREST_Naturgucker,
-								 BaseClasses.clsEnums.eExportTypes.klsREST_Coleoweb,
-								 BaseClasses.clsEnums.eExportTypes.klsREST_Ornitho,
+							Case BaseClasses.clsEnums.eExportTypes.REST_Naturgucker,
+								 BaseClasses.clsEnums.eExportTypes.REST_Coleoweb,
+								 BaseClasses.clsEnums.eExportTypes.REST_Ornitho,
 								 BaseClasses.clsEnums.eExportTypes.klsTabellenexport,
-								 BaseClasses.clsEnums.eExportTypes.klsREST_InSax,
+								 BaseClasses.clsEnums.eExportTypes.REST_InSax,
 								 BaseClasses.clsEnums.eExportTypes.klsMultiBaseCS_Cloud,
-								 BaseClasses.clsEnums.eExportTypes.klsREST_Werbeo,
+								 BaseClasses.clsEnums.eExportTypes.REST_Werbeo,
 								 BaseClasses.clsEnums.eExportTypes.klsSHP_Einzelort_NG,
 								 BaseClasses.clsEnums.eExportTypes.klsSHP_Orte_und_Gebiete_alt,
-								 BaseClasses.clsEnums.eExportTypes.klsREST_Batlas
+								 BaseClasses.clsEnums.eExportTypes.REST_Batlas
 							' For the monitoring shape types, the old file is removed only
 							' when LayerName is blank. When a layer name is set, the existing
 							' file stays in place.
@@ -429,7 +429,7 @@ Partial Public Class clsExport
 				Case BaseClasses.clsEnums.eExportTypes.klsExcel_FFH_LRT
 					_App.AddLog(LogAction, "Export gestartet: FFH-Bewertungen (LRT)", "Exportdatei: " & _FileName, -1, -1)
 				'------------------------------------------------------------------------
-				Case BaseClasses.clsEnums.eExportTypes.klsCSV_Wolf
+				Case BaseClasses.clsEnums.eExportTypes.CSV_Wolf
 					_App.AddLog(LogAction, "Export gestartet: DDBW-CSV-Datei (" & _Observations.Count & " Beobachtungen)", "Exportdatei: " & _FileName, -1, -1)
 				'------------------------------------------------------------------------
 				Case BaseClasses.clsEnums.eExportTypes.klsExcel_Beobachtung
@@ -438,10 +438,10 @@ Partial Public Class clsExport
 				Case BaseClasses.clsEnums.eExportTypes.klsMDB_Beobachtung
 					_App.AddLog(LogAction, "Export gestartet: Access-Datenbank (" & _Observations.Count & " Beobachtungen)", "Exportdatei: " & _FileName, -1, -1)
 				'------------------------------------------------------------------------
-				Case BaseClasses.clsEnums.eExportTypes.klsMark_BatBase
+				Case BaseClasses.clsEnums.eExportTypes.Mark_BatBase
 					_App.AddLog(LogAction, "Export gestartet: BatBase-Mark-Datei (" & _Observations.Count & " Beobachtungen)", "Exportdatei: " & _FileName, -1, -1)
 				'------------------------------------------------------------------------
-				Case BaseClasses.clsEnums.eExportTypes.klsCSV_BatBase
+				Case BaseClasses.clsEnums.eExportTypes.CSV_BatBase
 					_App.AddLog(LogAction, "Export gestartet: BatBase-CSV-Datei (" & _Observations.Count & " Beobachtungen)", "Exportdatei: " & _FileName, -1, -1)
 				'------------------------------------------------------------------------
 				Case BaseClasses.clsEnums.eExportTypes.klsMultiBaseCS_file
@@ -550,7 +550,7 @@ Partial Public Class clsExport
 				Case BaseClasses.clsEnums.eExportTypes.klsHabides_Plus
 					_App.AddLog(LogAction, "Export gestartet: XML-Datei (Habides-Plus, " & _Observations.Count & " Beobachtungen)", "Exportdatei: " & _FileName, -1, -1)
 				'------------------------------------------------------------------------
-				Case BaseClasses.clsEnums.eExportTypes.klsBirdBase
+				Case BaseClasses.clsEnums.eExportTypes.BirdBase
 					Select Case _Properties_Export_BirdBase.Export_Type
 						' Each ring subtype logs two entries, one per output file, and uses
 						' its own file names instead of _FileName.
@@ -589,22 +589,22 @@ Partial Public Class clsExport
 							_App.AddLog(LogAction, "Export gestartet: BirdBase (" & sXMLType & ")", "Exportdatei: " & _FileName, -1, -1)
 					End Select
 				'------------------------------------------------------------------------
-				Case BaseClasses.clsEnums.eExportTypes.klsREST_Naturgucker
+				Case BaseClasses.clsEnums.eExportTypes.REST_Naturgucker
 					_App.AddLog(LogAction, "Export gestartet: Webservice, Naturgucker (" & _Observations.Count & " Beobachtungen)", "E-Mail-Adresse: " & Properties_Export_REST_Naturgucker.EMailAdresse, -1, -1)
 				'------------------------------------------------------------------------
-				Case BaseClasses.clsEnums.eExportTypes.klsREST_Ornitho
+				Case BaseClasses.clsEnums.eExportTypes.REST_Ornitho
 					_App.AddLog(LogAction, "Export gestartet: Webservice, Ornitho.de (" & _Observations.Count & " Beobachtungen)", "E-Mail-Adresse: " & Properties_Export_REST_Ornitho.EMailAdresse, -1, -1)
 				'------------------------------------------------------------------------
-				Case BaseClasses.clsEnums.eExportTypes.klsREST_Coleoweb
+				Case BaseClasses.clsEnums.eExportTypes.REST_Coleoweb
 					_App.AddLog(LogAction, "Export gestartet: Webservice, Coleoweb (" & _Observations.Count & " Beobachtungen)", "Benutzername: " & Properties_Export_REST_Coleoweb.Benutzername, -1, -1)
 				'------------------------------------------------------------------------
-				Case BaseClasses.clsEnums.eExportTypes.klsREST_InSax
+				Case BaseClasses.clsEnums.eExportTypes.REST_InSax
 					_App.AddLog(LogAction, "Export gestartet: Webservice, Insekten-Portale (Portal: " & Properties_Export_REST_InSax.PortalName & ", " & _Observations.Count & " Beobachtungen)", "Benutzername: " & Properties_Export_REST_InSax.EMailAdresse, -1, -1)
 				'------------------------------------------------------------------------
-				Case BaseClasses.clsEnums.eExportTypes.klsREST_Werbeo
+				Case BaseClasses.clsEnums.eExportTypes.REST_Werbeo
 					_App.AddLog(LogAction, "Export gestartet: Webservice, WerBeo (" & _Observations.Count & " Beobachtungen)", "Benutzername: " & Properties_Export_REST_Werbeo.EMailAdresse, -1, -1)
 				'------------------------------------------------------------------------
-				Case BaseClasses.clsEnums.eExportTypes.klsREST_Batlas
+				Case BaseClasses.clsEnums.eExportTypes.REST_Batlas
 					_App.AddLog(LogAction, "Export gestartet: Webservice, Batlas (" & _Observations.Count & " Beobachtungen)", "Benutzername: " & Properties_Export_REST_Batlas.Username, -1, -1)
 				'------------------------------------------------------------------------
 				Case BaseClasses.clsEnums.eExportTypes.klsMultiBaseCS_Cloud
@@ -630,16 +630,16 @@ Partial Public Class clsExport
 					 BaseClasses.clsEnums.eExportTypes.klsSHP_Einzelort_BB_Transponiert,
 					 BaseClasses.clsEnums.eExportTypes.klsXML_Monitoring_Art,
 					 BaseClasses.clsEnums.eExportTypes.klsSHP_Einzelort_BB,
-					 BaseClasses.clsEnums.eExportTypes.klsMark_BatBase,
+					 BaseClasses.clsEnums.eExportTypes.Mark_BatBase,
 					 BaseClasses.clsEnums.eExportTypes.klsSHP_Verbreitungsgebiet,
 					 BaseClasses.clsEnums.eExportTypes.klsBatBase,
 					 BaseClasses.clsEnums.eExportTypes.klsINSECTIS,
 					 BaseClasses.clsEnums.eExportTypes.klsHabides_Plus,
-					 BaseClasses.clsEnums.eExportTypes.klsMDB_Bundeslandvorkommen,
+					 BaseClasses.clsEnums.eExportTypes.MDB_Bundeslandvorkommen,
 					 BaseClasses.clsEnums.eExportTypes.klsTabellenexport,
-					 BaseClasses.clsEnums.eExportTypes.klsCSV_BatBase,
+					 BaseClasses.clsEnums.eExportTypes.CSV_BatBase,
 					 BaseClasses.clsEnums.eExportTypes.klsXML_Monitoring_LRT,
-					 BaseClasses.clsEnums.eExportTypes.klsCSV_Wolf,
+					 BaseClasses.clsEnums.eExportTypes.CSV_Wolf,
 					 BaseClasses.clsEnums.eExportTypes.klsCSV_KBS,
 					 BaseClasses.clsEnums.eExportTypes.klsCSV_KBS_FND,
 					 BaseClasses.clsEnums.eExportTypes.klsXML_Monitoring_Art_Bulk,
@@ -657,7 +657,7 @@ Partial Public Class clsExport
 					' _Export.GUID_Export. Adding a type to this list whose branch reads it
 					' raises a NullReferenceException, which ends in the Catch block.
 					blnStart = False
-				Case BaseClasses.clsEnums.eExportTypes.klsBirdBase
+				Case BaseClasses.clsEnums.eExportTypes.BirdBase
 					Select Case _Properties_Export_BirdBase.Export_Type
 						' This range test depends on the numeric order of
 						' eExport_BirdBase_Type. Every member whose value lies between
@@ -846,7 +846,7 @@ Partial Public Class clsExport
 						End If
 					End With
 
-				Case BaseClasses.clsEnums.eExportTypes.klsCSV_Wolf
+				Case BaseClasses.clsEnums.eExportTypes.CSV_Wolf
 					_Export_CSV_Wolf = New clsExport_CSV_Wolf(_App)
 					With _Export_CSV_Wolf
 						.Observations = _Observations
@@ -1059,7 +1059,7 @@ Partial Public Class clsExport
 							Return .DoExport
 						End If
 					End With
-				Case BaseClasses.clsEnums.eExportTypes.klsBirdBase
+				Case BaseClasses.clsEnums.eExportTypes.BirdBase
 					_Export_BirdBase = New clsExport_BirdBase(_App)
 					With _Export_BirdBase
 						.FileName = _FileName
@@ -1137,7 +1137,7 @@ Partial Public Class clsExport
 							Return .DoExport
 						End If
 					End With
-				Case BaseClasses.clsEnums.eExportTypes.klsMDB_Bundeslandvorkommen
+				Case BaseClasses.clsEnums.eExportTypes.MDB_Bundeslandvorkommen
 					_Export_MDB_Bundeslandvorkommen = New clsExport_MDB_Bundeslandvorkommen(_App)
 					With _Export_MDB_Bundeslandvorkommen
 						.FileName = _FileName
@@ -1238,7 +1238,7 @@ Partial Public Class clsExport
 						End If
 					End With
 
-				Case BaseClasses.clsEnums.eExportTypes.klsMark_BatBase
+				Case BaseClasses.clsEnums.eExportTypes.Mark_BatBase
 					_Export_Mark_BatBase = New clsExport_Mark_BatBase(_App)
 					With _Export_Mark_BatBase
 						.Observations = _Observations
@@ -1255,7 +1255,7 @@ Partial Public Class clsExport
 						End If
 					End With
 
-				Case BaseClasses.clsEnums.eExportTypes.klsCSV_BatBase
+				Case BaseClasses.clsEnums.eExportTypes.CSV_BatBase
 					_Export_CSV_BatBase = New clsExport_CSV_BatBase(_App)
 					With _Export_CSV_BatBase
 						.Observations = _Observations
@@ -1320,7 +1320,7 @@ Partial Public Class clsExport
 							Return .DoExport
 						End If
 					End With
-				Case BaseClasses.clsEnums.eExportTypes.klsREST_Naturgucker
+				Case BaseClasses.clsEnums.eExportTypes.REST_Naturgucker
 					_Export_REST_Naturgucker = New clsExport_REST_Naturgucker(_App)
 					With _Export_REST_Naturgucker
 						.Observations = _Observations
@@ -1336,7 +1336,7 @@ Partial Public Class clsExport
 						End If
 
 					End With
-				Case BaseClasses.clsEnums.eExportTypes.klsREST_InSax
+				Case BaseClasses.clsEnums.eExportTypes.REST_InSax
 					_Export_REST_InSax = New clsExport_REST_InSax(_App)
 					With _Export_REST_InSax
 						.Observations = _Observations
@@ -1352,7 +1352,7 @@ Partial Public Class clsExport
 						End If
 
 					End With
-				Case BaseClasses.clsEnums.eExportTypes.klsREST_Werbeo
+				Case BaseClasses.clsEnums.eExportTypes.REST_Werbeo
 					_Export_REST_Werbeo = New clsExport_REST_Werbeo(_App)
 					With _Export_REST_Werbeo
 						.Observations = _Observations
@@ -1368,7 +1368,7 @@ Partial Public Class clsExport
 						End If
 
 					End With
-				Case BaseClasses.clsEnums.eExportTypes.klsREST_Batlas
+				Case BaseClasses.clsEnums.eExportTypes.REST_Batlas
 					_Export_REST_Batlas = New clsExport_REST_Batlas(_App)
 					With _Export_REST_Batlas
 						.Observations = _Observations
@@ -1384,7 +1384,7 @@ Partial Public Class clsExport
 						End If
 
 					End With
-				Case BaseClasses.clsEnums.eExportTypes.klsREST_Ornitho
+				Case BaseClasses.clsEnums.eExportTypes.REST_Ornitho
 					_Export_REST_Ornitho = New clsExport_REST_Ornitho(_App)
 					With _Export_REST_Ornitho
 						.Observations = _Observations
@@ -1399,7 +1399,7 @@ Partial Public Class clsExport
 							Return .DoExport
 						End If
 					End With
-				Case BaseClasses.clsEnums.eExportTypes.klsREST_Coleoweb
+				Case BaseClasses.clsEnums.eExportTypes.REST_Coleoweb
 					_Export_REST_Coleoweb = New clsExport_REST_Coleoweb(_App)
 					With _Export_REST_Coleoweb
 						.Observations = _Observations

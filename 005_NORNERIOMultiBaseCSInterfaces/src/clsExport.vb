@@ -22,10 +22,10 @@ Partial Public Class clsExport
     ''' The selections start as Nothing rather than empty collections. Any code reading them has
     ''' to allow for Nothing.
     ''' </summary>
-    Private _Observations As BaseClasses.clsGUIDCollection = Nothing
+    Private _Observations As clsGUIDCollection = Nothing
     Private _Observations_IDs As List(Of Integer) = Nothing
-    Private _Places As BaseClasses.clsGUIDCollection = Nothing
-    Private _GUID_Parents As BaseClasses.clsGUIDCollection = Nothing
+    Private _Places As clsGUIDCollection = Nothing
+    Private _GUID_Parents As clsGUIDCollection = Nothing
     ''' <summary>
     ''' This is the base-class type of the same simple name, from another namespace. Inside this
     ''' class a bare clsExport means this coordinator, so the qualification must stay.

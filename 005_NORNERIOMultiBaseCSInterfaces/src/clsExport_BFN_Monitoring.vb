@@ -236,7 +236,7 @@ Friend Class clsExport_BFN_Monitoring
         ' Under SQL null logic NULL <> '' is not true, so NULL IDs already drop out here. The
         ' explicit IS NULL test is appended only for backends other than Access.
         strSQL.Append("AND tblGeometrie.ID_Ort_FFH_BfN <> '' ")
-        If _App.Database.DBMS <> eDBMS.ACCESS Then
+        If _App.Database.DBMS <> eDBMS.eAccess Then
             strSQL.Append("AND NOT tblGeometrie.ID_Ort_FFH_BfN IS NULL ")
         End If
         strSQL.Append("GROUP BY tblFFHBewertung.GUID_Ort, tblFFHBewertung.ID_Art ")
@@ -352,7 +352,7 @@ Friend Class clsExport_BFN_Monitoring
         End If
 
         Select Case oOrt.Bundesland
-            Case eBundeslaender.BadenWuerttemberg
+            Case eBundeslaender.Baden_Wuerttemberg
                 BundeslandKurz = "BW"
             Case eBundeslaender.Bayern
                 BundeslandKurz = "BY"
@@ -368,9 +368,9 @@ Friend Class clsExport_BFN_Monitoring
                 BundeslandKurz = "MV"
             Case eBundeslaender.Niedersachsen
                 BundeslandKurz = "NI"
-            Case eBundeslaender.NordrheinWestfalen
+            Case eBundeslaender.Nordrhein_Westfalen
                 BundeslandKurz = "NW"
-            Case eBundeslaender.RheinlandPfalz
+            Case eBundeslaender.Rheinland_Pfalz
                 BundeslandKurz = "RP"
             Case eBundeslaender.Saarland
                 BundeslandKurz = "SL"
@@ -380,7 +380,7 @@ Friend Class clsExport_BFN_Monitoring
                 BundeslandKurz = "ST"
             Case eBundeslaender.Schleswig_Holstein
                 BundeslandKurz = "SH"
-            Case eBundeslaender.Thueringen
+            Case eBundeslaender.Thüringen
                 BundeslandKurz = "TH"
             Case eBundeslaender.Berlin
                 BundeslandKurz = "BE"

@@ -456,26 +456,26 @@ Class clsExport_BFN_Monitoring_2017
       ' Some states also preset a region name. Any other state, and the national or special
       ' entries, leave the abbreviation or the name empty.
       Select Case _App.System.Bundesland
-        Case eBundeslaender.BadenWuerttemberg : strAbk = "BW"
+        Case eBundeslaender.Baden_Wuerttemberg : strAbk = "BW"
         Case eBundeslaender.Bayern : strAbk = "BY"
         Case eBundeslaender.Brandenburg : strAbk = "BB"
         Case eBundeslaender.Bremen : strAbk = "HB" : strName = "ATL"
         Case eBundeslaender.Hamburg : strAbk = "HH" : strName = "ATL"
         Case eBundeslaender.Hessen : strAbk = "HE" : strName = "KON"
-        Case eBundeslaender.MecklenburgVorpommern : strAbk = "MV"
+        Case eBundeslaender.Mecklenburg_Vorpommern : strAbk = "MV"
         Case eBundeslaender.Niedersachsen : strAbk = "NI"
-        Case eBundeslaender.NordrheinWestfalen : strAbk = "NW"
+        Case eBundeslaender.Nordrhein_Westfalen : strAbk = "NW"
         Case eBundeslaender.Rheinland_Pfalz : strAbk = "RP"
         Case eBundeslaender.Saarland : strAbk = "SL"
         Case eBundeslaender.Sachsen : strAbk = "SN" : strName = "KON"
-        Case eBundeslaender.SachsenAnhalt : strAbk = "ST"
-        Case eBundeslaender.SchleswigHolstein : strAbk = "SH"
-        Case eBundeslaender.Thueringen : strAbk = "TH" : strName = "KON"
-        Case eBundeslaender.Gesamtdeutschland
+        Case eBundeslaender.Sachsen_Anhalt : strAbk = "ST"
+        Case eBundeslaender.Schleswig_Holstein : strAbk = "SH"
+        Case eBundeslaender.Thüringen : strAbk = "TH" : strName = "KON"
+        Case eBundeslaender.Deutschland
         Case eBundeslaender.Funktionsberechtigung
         Case eBundeslaender.Arbeitsmappe
         Case eBundeslaender.alleAnzeigen
-        Case eBundeslaender.Ohne
+        Case eBundeslaender.None
 
           ' --- National
         Case eBundeslaender.National
@@ -483,8 +483,8 @@ Class clsExport_BFN_Monitoring_2017
         Case eBundeslaender.OrtZuordnen
 
           ' --- International
-        Case eBundeslaender.AW : strAbk = "AW"
-        Case eBundeslaender.BE : strAbk = "BE"
+        Case eBundeslaender.AWZone : strAbk = "AW"
+        Case eBundeslaender.Berlin : strAbk = "BE"
 
       End Select
 
@@ -683,12 +683,12 @@ Class clsExport_BFN_Monitoring_2017
       Jahr_von = _App.NetObjects.Functions.GetFFHDataPeriodStartJahr(Properties.Year)
       ' Runs for the six years from the period start. For example, a start of 2013 covers 2013 to
       ' 2018. The results are not used.
-      _App.NetObjects.Functions.CheckFFHBewertungen(_App, Properties.ID_Art, GUID_Ort, Jahr_von, eBundeslaender.Ohne, _App.System.Bundesland <> eBundeslaender.Ohne)
-      _App.NetObjects.Functions.CheckFFHBewertungen(_App, Properties.ID_Art, GUID_Ort, Jahr_von + 1, eBundeslaender.Ohne, _App.System.Bundesland <> eBundeslaender.Ohne)
-      _App.NetObjects.Functions.CheckFFHBewertungen(_App, Properties.ID_Art, GUID_Ort, Jahr_von + 2, eBundeslaender.Ohne, _App.System.Bundesland <> eBundeslaender.Ohne)
-      _App.NetObjects.Functions.CheckFFHBewertungen(_App, Properties.ID_Art, GUID_Ort, Jahr_von + 3, eBundeslaender.Ohne, _App.System.Bundesland <> eBundeslaender.Ohne)
-      _App.NetObjects.Functions.CheckFFHBewertungen(_App, Properties.ID_Art, GUID_Ort, Jahr_von + 4, eBundeslaender.Ohne, _App.System.Bundesland <> eBundeslaender.Ohne)
-      _App.NetObjects.Functions.CheckFFHBewertungen(_App, Properties.ID_Art, GUID_Ort, Jahr_von + 5, eBundeslaender.Ohne, _App.System.Bundesland <> eBundeslaender.Ohne)
+      _App.NetObjects.Functions.CheckFFHBewertungen(_App, Properties.ID_Art, GUID_Ort, Jahr_von, eBundeslaender.None, _App.System.Bundesland <> eBundeslaender.None)
+      _App.NetObjects.Functions.CheckFFHBewertungen(_App, Properties.ID_Art, GUID_Ort, Jahr_von + 1, eBundeslaender.None, _App.System.Bundesland <> eBundeslaender.None)
+      _App.NetObjects.Functions.CheckFFHBewertungen(_App, Properties.ID_Art, GUID_Ort, Jahr_von + 2, eBundeslaender.None, _App.System.Bundesland <> eBundeslaender.None)
+      _App.NetObjects.Functions.CheckFFHBewertungen(_App, Properties.ID_Art, GUID_Ort, Jahr_von + 3, eBundeslaender.None, _App.System.Bundesland <> eBundeslaender.None)
+      _App.NetObjects.Functions.CheckFFHBewertungen(_App, Properties.ID_Art, GUID_Ort, Jahr_von + 4, eBundeslaender.None, _App.System.Bundesland <> eBundeslaender.None)
+      _App.NetObjects.Functions.CheckFFHBewertungen(_App, Properties.ID_Art, GUID_Ort, Jahr_von + 5, eBundeslaender.None, _App.System.Bundesland <> eBundeslaender.None)
 
       ' --- Grunddaten ---------------------------------------------------------------
 

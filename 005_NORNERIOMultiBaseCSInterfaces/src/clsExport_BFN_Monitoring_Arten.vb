@@ -580,7 +580,7 @@ Public Class clsExport_BFN_Monitoring_Arten
         ' overriding Properties.BioReg. The other states keep the region chosen above. An
         ' unmatched state writes an empty Bundesland attribute.
         Select Case Properties.Bundesland
-            Case Standard.BaseClasses.Enums.eBundeslaender.BadenWuertemberg
+            Case Standard.BaseClasses.Enums.eBundeslaender.Baden_Wuerttemberg
                 Res = "BW"
             Case Standard.BaseClasses.Enums.eBundeslaender.Bayern
                 Res = "BY"
@@ -597,24 +597,24 @@ Public Class clsExport_BFN_Monitoring_Arten
             Case Standard.BaseClasses.Enums.eBundeslaender.Hamburg
                 Res = "HH"
                 Bioreg = "ATL"
-            Case Standard.BaseClasses.Enums.eBundeslaender.MecklenburgVorpommern
+            Case Standard.BaseClasses.Enums.eBundeslaender.Mecklenburg_Vorpommern
                 Res = "MV"
             Case Standard.BaseClasses.Enums.eBundeslaender.Niedersachsen
                 Res = "NI"
-            Case Standard.BaseClasses.Enums.eBundeslaender.NordrheinWestfalen
+            Case Standard.BaseClasses.Enums.eBundeslaender.Nordrhein_Westfalen
                 Res = "NW"
-            Case Standard.BaseClasses.Enums.eBundeslaender.RheinlandPfalz
+            Case Standard.BaseClasses.Enums.eBundeslaender.Rheinland_Pfalz
                 Res = "RP"
-            Case Standard.BaseClasses.Enums.eBundeslaender.SchleswigHolstein
+            Case Standard.BaseClasses.Enums.eBundeslaender.Schleswig_Holstein
                 Res = "SH"
             Case Standard.BaseClasses.Enums.eBundeslaender.Saarland
                 Res = "SL"
             Case Standard.BaseClasses.Enums.eBundeslaender.Sachsen
                 Res = "SN"
                 Bioreg = "KON"
-            Case Standard.BaseClasses.Enums.eBundeslaender.SachsenAnhalt
+            Case Standard.BaseClasses.Enums.eBundeslaender.Sachsen_Anhalt
                 Res = "ST"
-            Case Standard.BaseClasses.Enums.eBundeslaender.Thueringen
+            Case Standard.BaseClasses.Enums.eBundeslaender.Thüringen
                 Res = "TH"
                 Bioreg = "KON"
             Case Standard.BaseClasses.Enums.eBundeslaender.Ausland
@@ -794,7 +794,7 @@ Public Class clsExport_BFN_Monitoring_Arten
             ' detail 124 holds this place's formatted BfN-ID. On Oracle both sides are
             ' upper-cased, so the match ignores case. Otherwise the value is compared as stored.
             ' Quotes in the ID are doubled for the SQL literal.
-            If _App.Database.DBMS = Standard.BaseClasses.Enums.eDBMS.Oracle Then
+            If _App.Database.DBMS = Standard.BaseClasses.Enums.eDBMS.eOracle Then
                 DSErsatz = _App.Database.GetDataset("SELECT ID_Ort_FFH_BFN AS ID_Ort_FFH_BFN FROM tblGeometrie WHERE GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieDetails WHERE ID_Zusatzinfo=124 AND UPPER(CAST(Wert AS VARCHAR(MAX)))='" & BfnId.Trim.ToUpper.Replace("'", "''") & "')")
             Else
                 DSErsatz = _App.Database.GetDataset("SELECT ID_Ort_FFH_BFN AS ID_Ort_FFH_BFN FROM tblGeometrie WHERE GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieDetails WHERE ID_Zusatzinfo=124 AND Wert='" & BfnId.Trim.Replace("'", "''") & "')")

@@ -166,9 +166,9 @@ Public Class clsExport_BFN_Monitoring_Arten_Bulk
 
     ' Each DBMS needs Wert converted differently before it can be compared with '1'.
     Select Case _App.Database.DBMS
-      Case Standard.BaseClasses.Enums.eDBMS.SqlServer
+      Case Standard.BaseClasses.Enums.eDBMS.eSQLServer
         strSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND CAST(Wert AS VARCHAR(MAX))='1')")
-      Case Standard.BaseClasses.Enums.eDBMS.PostgreSQL
+      Case Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
         strSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND to_char(Wert)='1')")
       Case Else
         strSQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND Wert='1')")

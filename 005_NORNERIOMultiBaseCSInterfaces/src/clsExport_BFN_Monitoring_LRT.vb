@@ -496,7 +496,7 @@ Public Class clsExport_BFN_Monitoring_LRT
                 Bundesland = "SN" : BioReg = "KON"
             Case eBundeslaender.Sachsen_Anhalt
                 Bundesland = "ST"
-            Case eBundeslaender.Thueringen
+            Case eBundeslaender.Thüringen
                 Bundesland = "TH" : BioReg = "KON"
             Case eBundeslaender.Meer
                 Bundesland = "AW"
@@ -634,7 +634,7 @@ Public Class clsExport_BFN_Monitoring_LRT
         Select Case ErloschenGrund_Num
             Case 2249
                 'hole Ersatzfläche
-                If _App.Database.DBMS = eDBMS.SQLServer Then
+                If _App.Database.DBMS = eDBMS.eSQLServer Then
                     ' On SQL Server, Wert is cast to VARCHAR(MAX) and upper-cased on both
                     ' sides, so the match ignores case. The other branch compares Wert as
                     ' stored. Single quotes are doubled to keep the literal intact.

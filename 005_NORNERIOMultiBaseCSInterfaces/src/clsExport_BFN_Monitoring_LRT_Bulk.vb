@@ -172,9 +172,9 @@ Public Class clsExport_BFN_Monitoring_LRT_Bulk
         SQL.Append("(Jahr BETWEEN " & _App.NetObjects.Functions.GetFFHDataPeriodStartJahr(Properties.Jahr) & " AND " & _App.NetObjects.Functions.GetFFHDataPeriodEndJahr(Properties.Jahr) & " OR ")
         ' The MSSQL and Oracle forms convert Wert to a plain string before comparing it with '1'.
         Select Case _App.Database.DBMS
-            Case Enums.eDBMS.MSSQLServer
+            Case Enums.eDBMS.eSQLServer
                 SQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND CAST(Wert AS VARCHAR(MAX))='1')")
-            Case Enums.eDBMS.Oracle
+            Case Enums.eDBMS.eOracle
                 SQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND to_char(Wert)='1')")
             Case Else
                 SQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=87 AND Wert='1')")
@@ -372,7 +372,7 @@ Public Class clsExport_BFN_Monitoring_LRT_Bulk
                 Select Case kvp.Value.BioGeoReg
                     Case clsEnums.eBioGeogrRegion.Alpin
                         tmp_FullFilePath.Append("ALP_")
-                    Case clsEnums.eBioGeogrRegion.Atlantik
+                    Case clsEnums.eBioGeogrRegion.Atlantisch
                         tmp_FullFilePath.Append("ATL_")
                     Case clsEnums.eBioGeogrRegion.Kontinental
                         tmp_FullFilePath.Append("KON_")

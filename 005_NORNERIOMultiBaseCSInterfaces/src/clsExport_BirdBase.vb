@@ -2252,7 +2252,7 @@ Friend Class clsExport_BirdBase
                     SQLStrBeo.Clear()
                     For Each Ringnummer As String In RingnumbersToImport
                         If SQLStrBeo.Length > 0 Then SQLStrBeo.Append(",")
-                        SQLStrBeo.Append(FormatValue(Ringnummer, True, True, "", Standard.BaseClasses.Enums.eDBMS.Access2000OrHigher, False, False, False))
+                        SQLStrBeo.Append(FormatValue(Ringnummer, True, True, "", Standard.BaseClasses.Enums.eDBMS.eAccess, False, False, False))
                         ' A chunk is closed only after the length limit is exceeded, so a chunk
                         ' can run one ring number past MaxQueryLength. The remaining entries form
                         ' the last chunk.

@@ -504,7 +504,7 @@ Friend Class clsExport_CSV_BatBase
                             ' For detail type 11 a numeric stored value is looked up in
                             ' MemoryData. Non-numeric values are copied as they are.
                             If _CoFaktoren(strKey).ID_DT = 11 AndAlso NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(NZ(drwData("CO_" & _CoFaktoren(strKey).ID_UF), "")) Then
-                                .Item("CO_" & _CoFaktoren(strKey).ID_UF) = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Multimedia, CStr(NZ(drwData("CO_" & _CoFaktoren(strKey).ID_UF), "")), eSprache.Deutsch)
+                                .Item("CO_" & _CoFaktoren(strKey).ID_UF) = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Multimedia, CStr(NZ(drwData("CO_" & _CoFaktoren(strKey).ID_UF), "")), eSprache.German)
                             Else
                                 .Item("CO_" & _CoFaktoren(strKey).ID_UF) = NZ(drwData("CO_" & _CoFaktoren(strKey).ID_UF), "")
                             End If

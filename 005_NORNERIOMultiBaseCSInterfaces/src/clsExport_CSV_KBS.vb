@@ -173,7 +173,7 @@ Public Class clsExport_CSV_KBS
 
         SQL.Append("SELECT ")
         Select Case _App.Database.DBMS
-          Case Standard.BaseClasses.Enums.eDBMS.SQLServer
+          Case Standard.BaseClasses.Enums.eDBMS.eSQLServer
             ' Splits the code at a fixed position. A 10-character code yields characters 1 to 4
             ' and characters 6 to 10, so the 5th character is left out.
             SQL.Append("SUBSTRING(tblArten.BfN_Code, 1, 4) AS RBPA_NR_REFTAXTYP, ")
@@ -208,7 +208,7 @@ Public Class clsExport_CSV_KBS
         SQL.Append("tblFFHKBSLRT.ID_Sort AS RBPA_PARAM_SORT, ")
 
         Select Case _App.Database.DBMS
-          Case Standard.BaseClasses.Enums.eDBMS.SQLServer
+          Case Standard.BaseClasses.Enums.eDBMS.eSQLServer
             SQL.Append("CASE tblFFHKBSLRT.ID_KBSLRTGruppe WHEN 1 THEN 'Habitatstrukturen' WHEN 2 THEN 'Arteninventar' WHEN 3 THEN 'Beeinträchtigungen' END AS RBPA_PARAM_TYP, ")
         End Select
 

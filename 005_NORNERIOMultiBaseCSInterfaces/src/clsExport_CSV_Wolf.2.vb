@@ -114,8 +114,8 @@ Partial Public Class clsExport_CSV_Wolf
         strInfo.Append(GetResultItem("", 0, "", True) & Properties.Trennzeichen)
 
         'Nachweissicherheit
-        strTemp = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Nachweissicherheit, CStr(clsGlobalFunctions.NZ(oRow("ID_Nachweissicherheit"), "0")), clsEnums.eSprache.D)
-        ' The quality ID is looked up in MemoryData and written as its German text (eSprache.D).
+        strTemp = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Nachweissicherheit, CStr(clsGlobalFunctions.NZ(oRow("ID_Nachweissicherheit"), "0")), clsEnums.eSprache.German)
+        ' The quality ID is looked up in MemoryData and written as its German text (eSprache.German).
         strInfo.Append(GetResultItem(strTemp, 22, "", True) & Properties.Trennzeichen)
 
         'Meldepflicht
@@ -125,7 +125,7 @@ Partial Public Class clsExport_CSV_Wolf
         strInfo.Append(strTemp & Properties.Trennzeichen)
 
         'Nachweissicherheit (Erst)
-        strTemp = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Nachweissicherheit, CStr(clsGlobalFunctions.NZ(oRow("ID_Nachweissicherheit_Erst"), "0")), clsEnums.eSprache.D)
+        strTemp = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Nachweissicherheit, CStr(clsGlobalFunctions.NZ(oRow("ID_Nachweissicherheit_Erst"), "0")), clsEnums.eSprache.German)
         ' This is the same lookup for ID_Nachweissicherheit_Erst, so the current rating and the
         ' first rating are exported side by side.
         strInfo.Append(GetResultItem(strTemp, 22, "", True) & Properties.Trennzeichen)
@@ -176,7 +176,7 @@ Partial Public Class clsExport_CSV_Wolf
         strTemp = CStr(clsGlobalFunctions.NZ((oRow("ID_GenauigkeitDatum")), ""))
         ' A numeric ID is replaced by its German text. Any other value, including an empty one, is
         ' written as it came.
-        If BaseFunctions.IsNumber(strTemp.Trim()) Then strTemp = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.NachweisGenauigkeit, strTemp.Trim(), clsEnums.eSprache.D)
+        If BaseFunctions.IsNumber(strTemp.Trim()) Then strTemp = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.NachweisGenauigkeit, strTemp.Trim(), clsEnums.eSprache.German)
         strInfo.Append(GetResultItem(strTemp, 99, "", True) & Properties.Trennzeichen)
 
         'Datumgueltig
@@ -252,7 +252,7 @@ Partial Public Class clsExport_CSV_Wolf
         strTemp = CStr(clsGlobalFunctions.NZ((oRow("ID_Toleranz")), ""))
         ' This follows the same rule as the date accuracy: a numeric ID becomes German text, and
         ' any other value is kept unchanged.
-        If BaseFunctions.IsNumber(strTemp.Trim()) Then strTemp = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Nachweistoleranz, strTemp.Trim(), clsEnums.eSprache.D)
+        If BaseFunctions.IsNumber(strTemp.Trim()) Then strTemp = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Toleranz, strTemp.Trim(), clsEnums.eSprache.German)
         strInfo.Append(GetResultItem(strTemp, 11, "", True) & Properties.Trennzeichen)
 
         ' Each type appends its own block after the common columns. Positions are fixed for the

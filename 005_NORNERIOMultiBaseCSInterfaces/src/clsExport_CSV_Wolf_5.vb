@@ -26,11 +26,4 @@ Partial Public Class clsExport_CSV_Wolf
 		End Try
 	End Sub
 
-	Private Structure udtGangart
-		Dim Gangart As String
-		Dim Lage As Integer
-		Dim Breite As Integer
-		Dim Laenge As Integer
-	End Structure
-
 End Class

@@ -239,7 +239,7 @@ Public Class clsExport_Cloud
 
     ' ExportTable returns -1 or 0, which convert to True and False. After a cancel (0) the
     ' remaining uploads are skipped by AndAlso.
-    bErg = bErg AndAlso ExportTable(eCloudTables.DatenToserver, Observations)
+    bErg = bErg AndAlso ExportTable(eCloudTables.tblDaten, Observations)
     bErg = bErg AndAlso ExportTable(eCloudTables.tblAtlas, Observations)
     bErg = bErg AndAlso ExportTable(eCloudTables.tblHerkunft, Observations)
     bErg = bErg AndAlso ExportTable(eCloudTables.tblSammlung, Observations)
@@ -549,7 +549,7 @@ Public Class clsExport_Cloud
         Case eCloudTables.tblFiles
           sSQL = "SELECT * FROM tblFiles WHERE tblFiles.GUID_File IN (" & sQuery & ")"
 
-        Case eCloudTables.DatenToserver
+        Case eCloudTables.tblDaten
           sSQL = "SELECT * FROM tblDaten WHERE tblDaten.GUID_Daten IN (" & sQuery & ")"
 
         Case eCloudTables.tblAufnahme
@@ -568,7 +568,7 @@ Public Class clsExport_Cloud
       ' The GUIDs referenced by these rows are collected before the upload, so the location and
       ' observer tables exported later include them.
       Select Case nTable
-        Case eCloudTables.DatenToserver
+        Case eCloudTables.tblDaten
           For Each DB_Row As DataRow In DB_DataSet.Tables(0).Rows
             If GUID_Empty(NZ(DB_Row("GUID_Ort"), "").ToString) = False Then _GUID_Orte.Add(NZ(DB_Row("GUID_Ort"), "").ToString)
             If GUID_Empty(NZ(DB_Row("GUID_Beobachter"), "").ToString) = False Then _GUID_Beobachter.Add(NZ(DB_Row("GUID_Beobachter"), "").ToString)
@@ -617,7 +617,7 @@ Public Class clsExport_Cloud
       End If
 
       Select Case nTable
-        Case eCloudTables.DatenToserver
+        Case eCloudTables.tblDaten
           ' Only the main observation table counts toward NumWorkDone.
           _NumWorkDone = _NumWorkDone + DB_DataSet.Tables(0).Rows.Count
       End Select
@@ -647,7 +647,7 @@ Public Class clsExport_Cloud
             If sDependentSQL.Trim = "" Then Exit Do
             ' The delete statement is always built in Access syntax, while the select above
             ' follows Application.Database.DBMS.
-            sDependentDeleteSQL = oCloudTable.CloudDependentTables(nTableIndex).DeleteSQL(DB_DataSet, Standard.BaseClasses.Enums.eDBMS.Access)
+            sDependentDeleteSQL = oCloudTable.CloudDependentTables(nTableIndex).DeleteSQL(DB_DataSet, Standard.BaseClasses.Enums.eDBMS.eAccess)
             dsCloudData = Application.Database.GetDataset(sDependentSQL)
             If dsCloudData Is Nothing Then Exit Do
             If dsCloudData.Tables(0).Rows.Count = 0 Then Exit Do
@@ -677,7 +677,7 @@ Public Class clsExport_Cloud
     Next
 
     Select Case nTable
-      Case eCloudTables.DatenToserver
+      Case eCloudTables.tblDaten
         ' Reached only when the table was not canceled. It records every GUID in the collection,
         ' not only those the service returned.
         Application.NetObjects.Functions.AddGUIDsDatenToExport(Application, GUID_Collection.GUIDs, _GUID_Export)

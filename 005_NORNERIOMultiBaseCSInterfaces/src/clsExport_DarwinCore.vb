@@ -282,37 +282,37 @@ Public Class clsExport_DarwinCore
            ' The three licence Select blocks below must list the same enum members. An unlisted
            ' licence leaves the url attribute and the following elements empty.
            Select Case Me.Properties.MetaData_License
-               Case BaseClasses.clsEnums.eCreativeCommonsLicense.License_CC_0
+               Case BaseClasses.clsEnums.eCreativeCommonsLicense.CC_0
                    oWriter.WriteAttributeString("url", "https://creativecommons.org/publicdomain/zero/1.0/deed.de")
                    oWriter.WriteStartElement("citetitle")
                    oWriter.WriteString("Creative Commons Universell (CC-0) License")
                    oWriter.WriteEndElement()
-               Case BaseClasses.clsEnums.eCreativeCommonsLicense.License_CC_BY_4_0
+               Case BaseClasses.clsEnums.eCreativeCommonsLicense.CC_BY
                    oWriter.WriteAttributeString("url", "https://creativecommons.org/licenses/by/4.0/legalcode")
                    oWriter.WriteStartElement("citetitle")
                    oWriter.WriteString("Creative Commons Attribution (CC-BY 4.0) License")
                    oWriter.WriteEndElement()
-               Case BaseClasses.clsEnums.eCreativeCommonsLicense.License_CC_BY_NC_4_0
+               Case BaseClasses.clsEnums.eCreativeCommonsLicense.CC_BY_NC
                    oWriter.WriteAttributeString("url", "https://creativecommons.org/licenses/by-nc/4.0/legalcode")
                    oWriter.WriteStartElement("citetitle")
                    oWriter.WriteString("Creative Commons Attribution Non Commercial (CC-BY-NC 4.0) License")
                    oWriter.WriteEndElement()
-               Case BaseClasses.clsEnums.eCreativeCommonsLicense.License_CC_BY_NC_ND_4_0
+               Case BaseClasses.clsEnums.eCreativeCommonsLicense.CC_BY_NC_ND
                    oWriter.WriteAttributeString("url", "https://creativecommons.org/licenses/by-nc-nd/4.0/legalcode")
                    oWriter.WriteStartElement("citetitle")
                    oWriter.WriteString("Creative Commons Attribution Non Commercial No Derivatives (CC-BY-NC-ND 4.0) License")
                    oWriter.WriteEndElement()
-               Case BaseClasses.clsEnums.eCreativeCommonsLicense.License_CC_BY_NC_SA_4_0
+               Case BaseClasses.clsEnums.eCreativeCommonsLicense.CC_BY_NC_SA
                    oWriter.WriteAttributeString("url", "https://creativecommons.org/licenses/by-nc-sa/4.0/legalcode")
                    oWriter.WriteStartElement("citetitle")
                    oWriter.WriteString("Creative Commons Attribution Non Commercial Share Alike (CC-BY-NC-SA 4.0) License")
                    oWriter.WriteEndElement()
-               Case BaseClasses.clsEnums.eCreativeCommonsLicense.License_CC_BY_ND_4_0
+               Case BaseClasses.clsEnums.eCreativeCommonsLicense.CC_BY_ND
                    oWriter.WriteAttributeString("url", "https://creativecommons.org/licenses/by-nd/4.0/legalcode")
                    oWriter.WriteStartElement("citetitle")
                    oWriter.WriteString("Creative Commons Attribution No Derivatives (CC-BY-ND 4.0) License")
                    oWriter.WriteEndElement()
-               Case BaseClasses.clsEnums.eCreativeCommonsLicense.License_CC_BY_SA_4_0
+               Case BaseClasses.clsEnums.eCreativeCommonsLicense.CC_BY_SA
                    oWriter.WriteAttributeString("url", "https://creativecommons.org/licenses/by-sa/4.0/legalcode")
                    oWriter.WriteStartElement("citetitle")
                    oWriter.WriteString("Creative Commons Attribution Share Alike (CC-BY-SA 4.0) License")
@@ -326,56 +326,56 @@ Public Class clsExport_DarwinCore
            oWriter.WriteStartElement("licensed")
            oWriter.WriteStartElement("licenseName")
            Select Case Me.Properties.MetaData_License
-               Case BaseClasses.clsEnums.eCreativeCommonsLicense.License_CC_0
+               Case BaseClasses.clsEnums.eCreativeCommonsLicense.CC_0
                    oWriter.WriteString("Creative Commons Universell 1.0 International")
-               Case BaseClasses.clsEnums.eCreativeCommonsLicense.License_CC_BY_4_0
+               Case BaseClasses.clsEnums.eCreativeCommonsLicense.CC_BY
                    oWriter.WriteString("Creative Commons Attribution 4.0 International")
-               Case BaseClasses.clsEnums.eCreativeCommonsLicense.License_CC_BY_NC_4_0
+               Case BaseClasses.clsEnums.eCreativeCommonsLicense.CC_BY_NC
                    oWriter.WriteString("Creative Commons Attribution Non Commercial 4.0 International")
-               Case BaseClasses.clsEnums.eCreativeCommonsLicense.License_CC_BY_NC_ND_4_0
+               Case BaseClasses.clsEnums.eCreativeCommonsLicense.CC_BY_NC_ND
                    oWriter.WriteString("Creative Commons Attribution Non Commercial No Derivatives 4.0 International")
-               Case BaseClasses.clsEnums.eCreativeCommonsLicense.License_CC_BY_NC_SA_4_0
+               Case BaseClasses.clsEnums.eCreativeCommonsLicense.CC_BY_NC_SA
                    oWriter.WriteString("Creative Commons Attribution Non Commercial Share Alike 4.0 International")
-               Case BaseClasses.clsEnums.eCreativeCommonsLicense.License_CC_BY_ND_4_0
+               Case BaseClasses.clsEnums.eCreativeCommonsLicense.CC_BY_ND
                    oWriter.WriteString("Creative Commons Attribution No Derivatives 4.0 International")
-               Case BaseClasses.clsEnums.eCreativeCommonsLicense.License_CC_BY_SA_4_0
+               Case BaseClasses.clsEnums.eCreativeCommonsLicense.CC_BY_SA
                    oWriter.WriteString("Creative Commons Attribution Share Alike 4.0 International")
            End Select
            oWriter.WriteEndElement()
            oWriter.WriteStartElement("url")
            Select Case Me.Properties.MetaData_License
-               Case BaseClasses.clsEnums.eCreativeCommonsLicense.License_CC_0
+               Case BaseClasses.clsEnums.eCreativeCommonsLicense.CC_0
                    oWriter.WriteString("https://creativecommons.org/publicdomain/zero/1.0/deed.de")
-               Case BaseClasses.clsEnums.eCreativeCommonsLicense.License_CC_BY_4_0
+               Case BaseClasses.clsEnums.eCreativeCommonsLicense.CC_BY
                    oWriter.WriteString("https://creativecommons.org/licenses/by/4.0/legalcode")
-               Case BaseClasses.clsEnums.eCreativeCommonsLicense.License_CC_BY_NC_4_0
+               Case BaseClasses.clsEnums.eCreativeCommonsLicense.CC_BY_NC
                    oWriter.WriteString("https://creativecommons.org/licenses/by-nc/4.0/legalcode")
-               Case BaseClasses.clsEnums.eCreativeCommonsLicense.License_CC_BY_NC_ND_4_0
+               Case BaseClasses.clsEnums.eCreativeCommonsLicense.CC_BY_NC_ND
                    oWriter.WriteString("https://creativecommons.org/licenses/by-nc-nd/4.0/legalcode")
-               Case BaseClasses.clsEnums.eCreativeCommonsLicense.License_CC_BY_NC_SA_4_0
+               Case BaseClasses.clsEnums.eCreativeCommonsLicense.CC_BY_NC_SA
                    oWriter.WriteString("https://creativecommons.org/licenses/by-nc-sa/4.0/legalcode")
-               Case BaseClasses.clsEnums.eCreativeCommonsLicense.License_CC_BY_ND_4_0
+               Case BaseClasses.clsEnums.eCreativeCommonsLicense.CC_BY_ND
                    oWriter.WriteString("https://creativecommons.org/licenses/by-nd/4.0/legalcode")
-               Case BaseClasses.clsEnums.eCreativeCommonsLicense.License_CC_BY_SA_4_0
+               Case BaseClasses.clsEnums.eCreativeCommonsLicense.CC_BY_SA
                    oWriter.WriteString("https://creativecommons.org/licenses/by-sa/4.0/legalcode")
            End Select
            oWriter.WriteEndElement()
 
            oWriter.WriteStartElement("identifier")
            Select Case Me.Properties.MetaData_License
-               Case BaseClasses.clsEnums.eCreativeCommonsLicense.License_CC_0
+               Case BaseClasses.clsEnums.eCreativeCommonsLicense.CC_0
                    oWriter.WriteString("CC-0")
-               Case BaseClasses.clsEnums.eCreativeCommonsLicense.License_CC_BY_4_0
+               Case BaseClasses.clsEnums.eCreativeCommonsLicense.CC_BY
                    oWriter.WriteString("CC-BY-4.0")
-               Case BaseClasses.clsEnums.eCreativeCommonsLicense.License_CC_BY_NC_4_0
+               Case BaseClasses.clsEnums.eCreativeCommonsLicense.CC_BY_NC
                    oWriter.WriteString("CC-BY-NC-4.0")
-               Case BaseClasses.clsEnums.eCreativeCommonsLicense.License_CC_BY_NC_ND_4_0
+               Case BaseClasses.clsEnums.eCreativeCommonsLicense.CC_BY_NC_ND
                    oWriter.WriteString("CC-BY-NC-ND-4.0")
-               Case BaseClasses.clsEnums.eCreativeCommonsLicense.License_CC_BY_NC_SA_4_0
+               Case BaseClasses.clsEnums.eCreativeCommonsLicense.CC_BY_NC_SA
                    oWriter.WriteString("CC-BY-NC-SA-4.0")
-               Case BaseClasses.clsEnums.eCreativeCommonsLicense.License_CC_BY_ND_4_0
+               Case BaseClasses.clsEnums.eCreativeCommonsLicense.CC_BY_ND
                    oWriter.WriteString("CC-BY-ND-4.0")
-               Case BaseClasses.clsEnums.eCreativeCommonsLicense.License_CC_BY_SA_4_0
+               Case BaseClasses.clsEnums.eCreativeCommonsLicense.CC_BY_SA
                    oWriter.WriteString("CC-BY-SA-4.0")
            End Select
            oWriter.WriteEndElement()
@@ -756,7 +756,7 @@ Public Class clsExport_DarwinCore
            Dim SB As New StringBuilder
 
            Select Case _App.Database.DBMS
-               Case Enums.eDBMS.MSSQL
+               Case Enums.eDBMS.eSQLServer
                    SB.Append("WITH Hierarchy AS (")
                    SB.Append("SELECT a.ID_Art, a.ID_Parent, p.ID_Art AS Parent_ID_Art, p.Art_wissenschaftlich AS Parent_Art_wissenschaftlich, p.ID_Artentyp AS Parent_ID_Artentyp, 1 AS Level ")
                    SB.Append("FROM tblArten a LEFT JOIN tblArten p ON a.ID_Parent = p.ID_Art ")
@@ -769,7 +769,7 @@ Public Class clsExport_DarwinCore
                    SB.Append("FROM Hierarchy WHERE Parent_ID_Artentyp = 80) ")
                    SB.Append("SELECT a.ID_Art, gp.Parent_Art_wissenschaftlich FROM tblArten a ")
                    SB.Append("LEFT JOIN GefundeneParents gp ON a.ID_Art = gp.ID_Art AND gp.rn = 1")
-               Case Enums.eDBMS.PGSQL
+               Case Enums.eDBMS.ePostGreSQL
                    ' The only difference from the MSSQL text is the RECURSIVE keyword, which
                    ' PostgreSQL requires for a self-referencing CTE.
                    SB.Append("WITH RECURSIVE Hierarchy AS (")
@@ -1113,7 +1113,7 @@ Public Class clsExport_DarwinCore
                _SB.Append("de" & vbTab)                                                                                   '   language
                _SB.Append("HumanObservation" & vbTab)                                                                        '   basisOfRecord
                _SB.Append(NZ(oRow.Item("Anzahl_Min"), "") & vbTab)                                                        '   individualCount
-               _SB.Append(_App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.CodeGenauigkeitAnzahl, NZ(oRow.Item("ID_GenauigkeitAnzahl"), 0), BaseClasses.clsEnums.eSprache.English) & vbTab)    '   organismQuantityType
+               _SB.Append(_App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.GenauigkeitAnzahl, NZ(oRow.Item("ID_GenauigkeitAnzahl"), 0), BaseClasses.clsEnums.eSprache.English) & vbTab)    '   organismQuantityType
                _SB.Append(NZ(oRow.Item("Einheit"), "") & vbTab)                                                           '   lifeStage
                _SB.Append(NZ(oRow.Item("Reproduktion"), "") & vbTab)                                                      '   reproductiveCondition
                _SB.Append(NZ(oRow.Item("Verhalten"), "") & vbTab)                                                         '   behavior
@@ -1318,19 +1318,19 @@ Public Class clsExport_DarwinCore
                ' The column gets the underscore form of the licence, unlike the hyphenated
                ' identifier written to eml.xml.
                Select Case Me.Properties.MetaData_License
-                   Case BaseClasses.clsEnums.eCreativeCommonsLicense.License_CC_0
+                   Case BaseClasses.clsEnums.eCreativeCommonsLicense.CC_0
                        _SB.Append("CC_0" & vbTab)
-                   Case BaseClasses.clsEnums.eCreativeCommonsLicense.License_CC_BY_4_0
+                   Case BaseClasses.clsEnums.eCreativeCommonsLicense.CC_BY
                        _SB.Append("CC_BY_4_0" & vbTab)
-                   Case BaseClasses.clsEnums.eCreativeCommonsLicense.License_CC_BY_NC_4_0
+                   Case BaseClasses.clsEnums.eCreativeCommonsLicense.CC_BY_NC
                        _SB.Append("CC_BY_NC_4_0" & vbTab)
-                   Case BaseClasses.clsEnums.eCreativeCommonsLicense.License_CC_BY_NC_ND_4_0
+                   Case BaseClasses.clsEnums.eCreativeCommonsLicense.CC_BY_NC_ND
                        _SB.Append("CC_BY_NC_ND_4_0" & vbTab)
-                   Case BaseClasses.clsEnums.eCreativeCommonsLicense.License_CC_BY_NC_SA_4_0
+                   Case BaseClasses.clsEnums.eCreativeCommonsLicense.CC_BY_NC_SA
                        _SB.Append("CC_BY_NC_SA_4_0" & vbTab)
-                   Case BaseClasses.clsEnums.eCreativeCommonsLicense.License_CC_BY_ND_4_0
+                   Case BaseClasses.clsEnums.eCreativeCommonsLicense.CC_BY_ND
                        _SB.Append("CC_BY_ND_4_0" & vbTab)
-                   Case BaseClasses.clsEnums.eCreativeCommonsLicense.License_CC_BY_SA_4_0
+                   Case BaseClasses.clsEnums.eCreativeCommonsLicense.CC_BY_SA
                        _SB.Append("CC_BY_SA_4_0" & vbTab)
                End Select
 

@@ -20,6 +20,6 @@ Public Class clsExport_Excel_BFN_Monitoring_Art_Verbreitung_Properties
     End Set
   End Property
 
-  Private _Bundesland As Enums.eBundeslaender = Enums.eBundeslaender.keine
+  Private _Bundesland As Enums.eBundeslaender = Enums.eBundeslaender.None
 
 End Class

@@ -780,46 +780,46 @@ Friend Class clsExport_Excel_Beobachtungen
                                 ' when IsUseHerausgabe is off, rather than the value stored on
                                 ' the record.
                                 Case "Herausgabegenauigkeit".ToLower
-                                    WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Herausgabegenauigkeit, CStr(I_Value_Raster_length), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eSprache.Deutsch))
+                                    WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Herausgabegenauigkeit, CStr(I_Value_Raster_length), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eSprache.German))
 
                                 Case "Fundzustand".ToLower
                                     If IsNumber(NZ(obj("ID_Fundzustand"), "")) Then
-                                        WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Fundzustand, CStr(CInt(NZ(obj("ID_Fundzustand"), 0))), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eSprache.Deutsch))
+                                        WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Fundzustand, CStr(CInt(NZ(obj("ID_Fundzustand"), 0))), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eSprache.German))
                                     End If
 
                                 Case "Fundursache".ToLower
                                     If IsNumber(NZ(obj("ID_Fundursache"), "")) Then
-                                        WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Fundursache, CStr(CInt(NZ(obj("ID_Fundursache"), 0))), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eSprache.Deutsch))
+                                        WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Fundursache, CStr(CInt(NZ(obj("ID_Fundursache"), 0))), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eSprache.German))
                                     End If
 
                                 Case "Fundstatus".ToLower
                                     If IsNumber(NZ(obj("ID_Fundstatus"), "")) Then
-                                        WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Fundstatus, CStr(CInt(NZ(obj("ID_Fundstatus"), 0))), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eSprache.Deutsch))
+                                        WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Fundstatus, CStr(CInt(NZ(obj("ID_Fundstatus"), 0))), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eSprache.German))
                                     End If
 
                                 Case "BStatus_1".ToLower
                                     If IsNumber(NZ(obj("ID_BStatus_1"), "")) Then
-                                        WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.BStatus_1, CStr(CInt(NZ(obj("ID_BStatus_1"), 0))), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eSprache.Deutsch))
+                                        WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.BStatus_1, CStr(CInt(NZ(obj("ID_BStatus_1"), 0))), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eSprache.German))
                                     End If
 
                                 Case "BStatus_2".ToLower
                                     If IsNumber(NZ(obj("ID_BStatus_2"), "")) Then
-                                        WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.BStatus_2, CStr(CInt(NZ(obj("ID_BStatus_2"), 0))), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eSprache.Deutsch))
+                                        WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.BStatus_2, CStr(CInt(NZ(obj("ID_BStatus_2"), 0))), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eSprache.German))
                                     End If
 
                                 Case "BStatus_3".ToLower
                                     If IsNumber(NZ(obj("ID_BStatus_3"), "")) Then
-                                        WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.BStatus_3, CStr(CInt(NZ(obj("ID_BStatus_3"), 0))), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eSprache.Deutsch))
+                                        WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.BStatus_3, CStr(CInt(NZ(obj("ID_BStatus_3"), 0))), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eSprache.German))
                                     End If
 
                                 Case "BStatus_4".ToLower
                                     If IsNumber(NZ(obj("ID_BStatus_4"), "")) Then
-                                        WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.BStatus_4, CStr(CInt(NZ(obj("ID_BStatus_4"), 0))), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eSprache.Deutsch))
+                                        WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.BStatus_4, CStr(CInt(NZ(obj("ID_BStatus_4"), 0))), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eSprache.German))
                                     End If
 
                                 Case "VerifikationRing".ToLower
                                     If IsNumber(NZ(obj("ID_VerifikationRing"), "")) Then
-                                        WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.VerifikationRing, CStr(CInt(NZ(obj("ID_VerifikationRing"), 0))), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eSprache.Deutsch))
+                                        WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.VerifikationRing, CStr(CInt(NZ(obj("ID_VerifikationRing"), 0))), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eSprache.German))
                                     End If
 
                                 Case "Modultyp".ToLower
@@ -874,12 +874,12 @@ Friend Class clsExport_Excel_Beobachtungen
 
                                 Case "GenauigkeitAnzahl".ToLower
                                     If IsNumber(NZ(obj("ID_GenauigkeitAnzahl"), "")) Then
-                                        WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.GenauigkeitAnzahl, CStr(CInt(NZ(obj("ID_GenauigkeitAnzahl"), 0))), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eSprache.Deutsch))
+                                        WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.GenauigkeitAnzahl, CStr(CInt(NZ(obj("ID_GenauigkeitAnzahl"), 0))), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eSprache.German))
                                     End If
 
                                 Case "GenauigkeitDatum".ToLower
                                     If IsNumber(NZ(obj("ID_GenauigkeitDatum"), "")) Then
-                                        WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.GenauigkeitDatum, CStr(CInt(NZ(obj("ID_GenauigkeitDatum"), 0))), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eSprache.Deutsch))
+                                        WriteCellText(oDataRow_Excel, oDataRow_ODS, oField, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.GenauigkeitDatum, CStr(CInt(NZ(obj("ID_GenauigkeitDatum"), 0))), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eSprache.German))
                                     End If
 
                                 Case "Ortszuordnung (Typ)".ToLower

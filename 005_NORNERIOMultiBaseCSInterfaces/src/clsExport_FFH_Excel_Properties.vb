@@ -3,7 +3,7 @@
 ''' related to the FFH and BFN monitoring data analysis
 ''' </summary>
 Public Class clsExport_FFH_Excel_Properties
-  Property Modus As BaseClasses.clsEnums.eFFHMode = BaseClasses.clsEnums.eFFHMode.BFN_Monitoring
+  Property Modus As BaseClasses.clsEnums.eFFHMode = BaseClasses.clsEnums.eFFHMode.FFHMonitoring
   Property IsExportArten As Boolean = True
   ''' <summary>
   ''' Jahr starts at 0, which is distinct from any real calendar year.

@@ -6,7 +6,7 @@ Imports NORNERIO.Standard.BaseClasses
 ''' to the FFH ad BFN monitoring data.
 '''</summary> 
 Public Class clsExport_FFH_PDF_Properties
-  Property ExportModus As eFFHMode = eFFHMode.BFN_Monitoring
+  Property ExportModus As eFFHMode = eFFHMode.FFHMonitoring
   Property ExportPDFType As eFFHExportPDFType = eFFHExportPDFType.BeobachterUndArt
   Property ExportType As eFFHExportType = eFFHExportType.alle
   Property Jahr As Integer = 0
@@ -17,5 +17,5 @@ Public Class clsExport_FFH_PDF_Properties
   ''' Unlike the Excel and LRT property classes, this Bundesland has no setter mapping, so
   ''' Sachsen_Anhalt is kept as given.
   ''' </summary>
-  Property Bundesland As Enums.eBundeslaender = Enums.eBundeslaender.keine
+  Property Bundesland As Enums.eBundeslaender = Enums.eBundeslaender.None
 End Class

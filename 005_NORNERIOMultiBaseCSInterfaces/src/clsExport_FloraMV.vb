@@ -587,7 +587,7 @@ Friend Class clsExport_FloraMV
 
         Try
             'Art
-            strID_Art_GermanSL = oBeobachtung.Art.get_ID_Art_SubSystem("GermanSL")
+            strID_Art_GermanSL = oBeobachtung.Art.ID_Art_SubSystem("GermanSL")
             ' If there is no GermanSL id for the species, a dummy species may carry one in its
             ' detail text. Example: "GermanSL-ID: 12345" becomes taxonRef 12345. A non-numeric
             ' remainder is written as taxonName.

@@ -273,10 +273,10 @@ Friend Class clsExport_Insectis
 			_TempFileName = FileFunctions.GetTempFileName(".mdb", TempPath, False)
 			If TempPath.EndsWith("\") = False Then TempPath &= "\"
 			_TempFileName = TempPath & _TempFileName
-			_App.NetObjects.Access.CreateDatabase(_TempFileName, NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access, "")
+			_App.NetObjects.Access.CreateDatabase(_TempFileName, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, "")
 			_Cnn_MDB = _App.NetObjects.Access.ConnectDataBase_File(_TempFileName, "", False, False)
 		Else
-			_App.NetObjects.Access.CreateDatabase(FileName, NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access, "")
+			_App.NetObjects.Access.CreateDatabase(FileName, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, "")
 			_Cnn_MDB = _App.NetObjects.Access.ConnectDataBase_File(FileName, "", False, False)
 		End If
 		
@@ -679,7 +679,7 @@ Friend Class clsExport_Insectis
 						
 					Case "beobachtung_bemerkungen".Trim.ToLower : ValueS = StrBemerkung.ToString
 						
-					Case "basis_artgruppe".Trim.ToLower : ValueS = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Artgruppe, ID_Gruppe, NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eSprache.Wissenschaft)
+					Case "basis_artgruppe".Trim.ToLower : ValueS = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Artengruppen, ID_Gruppe, NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eSprache.Wissenschaft)
 						
 					Case "basis_datum1".Trim.ToLower : ValueS = Beobachtungsdatum
 						
@@ -715,7 +715,7 @@ Friend Class clsExport_Insectis
 						If ValueS.Trim = "" Then
 							ValueS = "NULL"
 						Else
-							ValueS = clsGlobalFunctions.FormatGUID(ValueS, NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access, ",", True)
+							ValueS = clsGlobalFunctions.FormatGUID(ValueS, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, ",", True)
 						End If
 						
 					' A comma decimal separator from the current culture is turned into a

@@ -241,8 +241,8 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
     ''' result replaces Me._GUIDs_Beobachter.
     ''' </summary>
     Private Sub Update_Beobachter()
-        Dim _GUIDs_ExportTMP_New As New BaseClasses.clsGUIDCollection(_App)
-        Dim _GUIDs_ExportTMP_Total As New BaseClasses.clsGUIDCollection(_App)
+        Dim _GUIDs_ExportTMP_New As New clsGUIDCollection(_App)
+        Dim _GUIDs_ExportTMP_Total As New clsGUIDCollection(_App)
         Dim _Sql As New Text.StringBuilder
         Dim _DS As DataSet
         Dim _DR As DataRow
@@ -378,8 +378,8 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
     ''' keeps its parent chain.
     ''' </summary>
     Private Sub Update_Orte()
-        Dim _GUIDs_ExportTMP_New As New BaseClasses.clsGUIDCollection(_App)
-        Dim _GUIDs_ExportTMP_Total As New BaseClasses.clsGUIDCollection(_App)
+        Dim _GUIDs_ExportTMP_New As New clsGUIDCollection(_App)
+        Dim _GUIDs_ExportTMP_Total As New clsGUIDCollection(_App)
         Dim _Sql As New Text.StringBuilder
         Dim _DS As DataSet
         Dim _GUIDs_Orte As New List(Of String)
@@ -481,8 +481,8 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
     ''' Update_Orte.
     ''' </summary>
     Private Sub Update_Regionen()
-        Dim _GUIDs_ExportTMP_New As New BaseClasses.clsGUIDCollection(_App)
-        Dim _GUIDs_ExportTMP_Total As New BaseClasses.clsGUIDCollection(_App)
+        Dim _GUIDs_ExportTMP_New As New clsGUIDCollection(_App)
+        Dim _GUIDs_ExportTMP_Total As New clsGUIDCollection(_App)
         Dim _Sql As New Text.StringBuilder
         Dim _DS As DataSet
         Dim _GUIDs_Orte As New List(Of String)
@@ -576,7 +576,7 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
     ''' Adds the tblGeometrie ancestors of GUIDs_Orte_New to GUIDs_Orte_TMP, recursing upward until
     ''' no new parent appears.
     ''' </summary>
-    Private Sub InsertGUIDsParent(GUIDs_Orte_New As List(Of String), ByRef GUIDs_Orte_TMP As BaseClasses.clsGUIDCollection)
+    Private Sub InsertGUIDsParent(GUIDs_Orte_New As List(Of String), ByRef GUIDs_Orte_TMP As clsGUIDCollection)
         Dim _DS As DataSet
         Dim _Sql As New Text.StringBuilder
         Dim _Value As String

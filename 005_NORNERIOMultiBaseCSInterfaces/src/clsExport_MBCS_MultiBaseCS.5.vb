@@ -70,7 +70,7 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
                                                                           _App.Database.CommandTimeOut, False,
                                                                           _App.Database.OLEDBTransaction, True)
                             Select Case _App.Database.DBMS
-                                Case Enums.eDBMS.MSSQL
+                                Case Enums.eDBMS.eSQLServer
                                     LIDs_Export = New List(Of Long)
                                     ' Here the column is read as Long and then narrowed.
                                     ' Convert.ToInt32 throws OverflowException for an ID above
@@ -246,7 +246,7 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
                                     ' CAST to varchar(36) on MySQL and PostgreSQL, and the raw
                                     ' column on MSSQL and the rest.
                                     Select Case Application.Database.DBMS
-                                        Case Enums.eDBMS.Access
+                                        Case Enums.eDBMS.eAccess
                                             Select Case Table
                                                 Case clsTables.eTables.tblDaten
                                                     objDS = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection,
@@ -260,7 +260,7 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
                                                                                            _App.Database.OLEDBTransaction, True)
                                             End Select
 
-                                        Case Enums.eDBMS.MSSQL
+                                        Case Enums.eDBMS.eSQLServer
                                             Select Case Table
                                                 Case clsTables.eTables.tblDaten
                                                     objDS = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection,
@@ -274,7 +274,7 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
                                                                                            _App.Database.OLEDBTransaction, True)
                                             End Select
 
-                                        Case Enums.eDBMS.MySQL
+                                        Case Enums.eDBMS.eMySQL
                                             Select Case Table
                                                 Case clsTables.eTables.tblDaten
                                                     objDS = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection,
@@ -288,7 +288,7 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
                                                                                            _App.Database.OLEDBTransaction, True)
                                             End Select
 
-                                        Case Enums.eDBMS.PostgreSQL
+                                        Case Enums.eDBMS.ePostGreSQL
                                             Select Case Table
                                                 Case clsTables.eTables.tblDaten
                                                     objDS = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection,
@@ -324,7 +324,7 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
                                     ' the casts above make Access, MySQL and PostgreSQL return
                                     ' text.
                                     Select Case Application.Database.DBMS
-                                        Case Enums.eDBMS.SQLite
+                                        Case Enums.eDBMS.eSQLite
 
                                             lstGUID_Data = (From r In objDS.Tables(0) Select r.Field(Of Guid)("GUID_Daten").ToString).ToList
                                         Case Else

@@ -327,7 +327,7 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
                             Select Case _App.Database.DBMS
                                 ' With PostSQL the GUID is parsed from its text form before being
                                 ' set.
-                                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.PostSQL
+                                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                                     gTEMP = New Guid(oRow.Item(oResultSet.GetName(ColumnIndex)).ToString)
                                     oRecord.SetGuid(ColumnIndex, gTEMP)
                                 Case Else

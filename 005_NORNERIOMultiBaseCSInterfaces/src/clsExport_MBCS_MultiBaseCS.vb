@@ -163,84 +163,84 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
         End Get
     End Property
 
-    Private ReadOnly Property GUIDs_Beobachter As BaseClasses.clsGUIDCollection
+    Private ReadOnly Property GUIDs_Beobachter As clsGUIDCollection
         Get
             If _GUIDs_Beobachter Is Nothing Then
-                _GUIDs_Beobachter = New NORNERIO.MultiBaseCS.BaseClasses.clsGUIDCollection(_App)
+                _GUIDs_Beobachter = New clsGUIDCollection(_App)
             End If
             Return _GUIDs_Beobachter
         End Get
     End Property
-    Private ReadOnly Property GUIDs_Herkunft As BaseClasses.clsGUIDCollection
+    Private ReadOnly Property GUIDs_Herkunft As clsGUIDCollection
         Get
             If _GUIDs_Herkunft Is Nothing Then
-                _GUIDs_Herkunft = New NORNERIO.MultiBaseCS.BaseClasses.clsGUIDCollection(_App)
+                _GUIDs_Herkunft = New clsGUIDCollection(_App)
             End If
             Return _GUIDs_Herkunft
         End Get
     End Property
-    Private ReadOnly Property GUIDs_Aufnahme As BaseClasses.clsGUIDCollection
+    Private ReadOnly Property GUIDs_Aufnahme As clsGUIDCollection
         Get
             If _GUIDs_Aufnahme Is Nothing Then
-                _GUIDs_Aufnahme = New NORNERIO.MultiBaseCS.BaseClasses.clsGUIDCollection(_App)
+                _GUIDs_Aufnahme = New clsGUIDCollection(_App)
             End If
             Return _GUIDs_Aufnahme
         End Get
     End Property
-    Private ReadOnly Property GUIDs_FilesParents As BaseClasses.clsGUIDCollection
+    Private ReadOnly Property GUIDs_FilesParents As clsGUIDCollection
         Get
             If _GUIDs_FilesParents Is Nothing Then
-                _GUIDs_FilesParents = New NORNERIO.MultiBaseCS.BaseClasses.clsGUIDCollection(_App)
+                _GUIDs_FilesParents = New clsGUIDCollection(_App)
             End If
             Return _GUIDs_FilesParents
         End Get
     End Property
-    Private ReadOnly Property GUIDs_File As BaseClasses.clsGUIDCollection
+    Private ReadOnly Property GUIDs_File As clsGUIDCollection
         Get
             If _GUIDs_File Is Nothing Then
-                _GUIDs_File = New NORNERIO.MultiBaseCS.BaseClasses.clsGUIDCollection(_App)
+                _GUIDs_File = New clsGUIDCollection(_App)
             End If
             Return _GUIDs_File
         End Get
     End Property
-    Private ReadOnly Property GUIDs_Literatur As BaseClasses.clsGUIDCollection
+    Private ReadOnly Property GUIDs_Literatur As clsGUIDCollection
         Get
             If _GUIDs_Literatur Is Nothing Then
-                _GUIDs_Literatur = New NORNERIO.MultiBaseCS.BaseClasses.clsGUIDCollection(_App)
+                _GUIDs_Literatur = New clsGUIDCollection(_App)
             End If
             Return _GUIDs_Literatur
         End Get
     End Property
 
-    Private ReadOnly Property GUIDs_Sammlung As BaseClasses.clsGUIDCollection
+    Private ReadOnly Property GUIDs_Sammlung As clsGUIDCollection
         Get
             If _GUIDs_Sammlung Is Nothing Then
-                _GUIDs_Sammlung = New NORNERIO.MultiBaseCS.BaseClasses.clsGUIDCollection(_App)
+                _GUIDs_Sammlung = New clsGUIDCollection(_App)
             End If
             Return _GUIDs_Sammlung
         End Get
     End Property
 
-    Private ReadOnly Property GUIDs_Atlas As BaseClasses.clsGUIDCollection
+    Private ReadOnly Property GUIDs_Atlas As clsGUIDCollection
         Get
             If _GUIDs_Atlas Is Nothing Then
-                _GUIDs_Atlas = New NORNERIO.MultiBaseCS.BaseClasses.clsGUIDCollection(_App)
+                _GUIDs_Atlas = New clsGUIDCollection(_App)
             End If
             Return _GUIDs_Atlas
         End Get
     End Property
-    Private ReadOnly Property GUIDs_Regionen As BaseClasses.clsGUIDCollection
+    Private ReadOnly Property GUIDs_Regionen As clsGUIDCollection
         Get
             If _GUIDs_Regionen Is Nothing Then
-                _GUIDs_Regionen = New NORNERIO.MultiBaseCS.BaseClasses.clsGUIDCollection(_App)
+                _GUIDs_Regionen = New clsGUIDCollection(_App)
             End If
             Return _GUIDs_Regionen
         End Get
     End Property
-    Private ReadOnly Property GUIDs_OrteUndGebiete As BaseClasses.clsGUIDCollection
+    Private ReadOnly Property GUIDs_OrteUndGebiete As clsGUIDCollection
         Get
             If _GUIDs_OrteUndGebiete Is Nothing Then
-                _GUIDs_OrteUndGebiete = New NORNERIO.MultiBaseCS.BaseClasses.clsGUIDCollection(_App)
+                _GUIDs_OrteUndGebiete = New clsGUIDCollection(_App)
             End If
             Return _GUIDs_OrteUndGebiete
         End Get
@@ -340,15 +340,15 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
             Return _App
         End Get
     End Property
-    Public Property GUIDs_Daten As BaseClasses.clsGUIDCollection
+    Public Property GUIDs_Daten As clsGUIDCollection
         Get
             ' Setting Nothing is allowed; the next read then creates a new empty collection.
             If _GUIDs_Daten Is Nothing Then
-                _GUIDs_Daten = New NORNERIO.MultiBaseCS.BaseClasses.clsGUIDCollection(_App)
+                _GUIDs_Daten = New clsGUIDCollection(_App)
             End If
             Return _GUIDs_Daten
         End Get
-        Set(value As BaseClasses.clsGUIDCollection)
+        Set(value As clsGUIDCollection)
             _GUIDs_Daten = value
         End Set
     End Property
@@ -392,18 +392,18 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
     Private _WorkErrorMessage As String = ""
     Private _ExportLogs As New List(Of Standard.Components.clsLogItem)
     Private _HasWorkError As Boolean = False
-    Private _GUIDs_Daten As BaseClasses.clsGUIDCollection = Nothing
-    Private _GUIDs_Beobachter As BaseClasses.clsGUIDCollection = Nothing
-    Private _GUIDs_Herkunft As BaseClasses.clsGUIDCollection = Nothing
-    Private _GUIDs_Sammlung As BaseClasses.clsGUIDCollection = Nothing
-    Private _GUIDs_Atlas As BaseClasses.clsGUIDCollection = Nothing
-    Private _GUIDs_OrteUndGebiete As BaseClasses.clsGUIDCollection = Nothing
-    Private _GUIDs_Aufnahme As BaseClasses.clsGUIDCollection = Nothing
-    Private _GUIDs_Literatur As BaseClasses.clsGUIDCollection = Nothing
-    Private _GUIDs_Regionen As BaseClasses.clsGUIDCollection = Nothing
-    Private _GUIDs_FilesParents As BaseClasses.clsGUIDCollection = Nothing
-    Private _GUIDs_File As BaseClasses.clsGUIDCollection = Nothing
-    Private _GUIDs_OrteUndGebieteFFH As BaseClasses.clsGUIDCollection = Nothing
+    Private _GUIDs_Daten As clsGUIDCollection = Nothing
+    Private _GUIDs_Beobachter As clsGUIDCollection = Nothing
+    Private _GUIDs_Herkunft As clsGUIDCollection = Nothing
+    Private _GUIDs_Sammlung As clsGUIDCollection = Nothing
+    Private _GUIDs_Atlas As clsGUIDCollection = Nothing
+    Private _GUIDs_OrteUndGebiete As clsGUIDCollection = Nothing
+    Private _GUIDs_Aufnahme As clsGUIDCollection = Nothing
+    Private _GUIDs_Literatur As clsGUIDCollection = Nothing
+    Private _GUIDs_Regionen As clsGUIDCollection = Nothing
+    Private _GUIDs_FilesParents As clsGUIDCollection = Nothing
+    Private _GUIDs_File As clsGUIDCollection = Nothing
+    Private _GUIDs_OrteUndGebieteFFH As clsGUIDCollection = Nothing
     Private _GUIDs_RingnummerAliasExported As List(Of String)
     Private _GUIDs_RingeExported As List(Of String)
     Private _GUIDs_Daten_Exclude_Verwendung As List(Of String)

@@ -365,11 +365,11 @@ Friend Class clsExport_MDB_BatBase
      If Not strPath.EndsWith("\") Then strPath &= "\"
      _TempFileName = strPath & _TempFileName
 
-     Application.NetObjects.Access.CreateDatabase(_TempFileName, Standard.BaseClasses.Enums.eDBMS.Access, "")
+     Application.NetObjects.Access.CreateDatabase(_TempFileName, Standard.BaseClasses.Enums.eDBMS.eAccess, "")
      _Cnn_MDB = Application.NetObjects.Access.ConnectDataBase_File(_TempFileName, "", False, False)
 
    Else
-     Application.NetObjects.Access.CreateDatabase(FileName, Standard.BaseClasses.Enums.eDBMS.Access, "")
+     Application.NetObjects.Access.CreateDatabase(FileName, Standard.BaseClasses.Enums.eDBMS.eAccess, "")
      _Cnn_MDB = Application.NetObjects.Access.ConnectDataBase_File(FileName, "", False, False)
 
    End If
@@ -441,7 +441,7 @@ Friend Class clsExport_MDB_BatBase
      If ObservationIDs.ToString.Length > Application.Database.MaxQueryLength Or i = Observations.Count - 1 Then
 
        ' Only records whose ID_AddIn is Beringungsdatei are read.
-       oDataset = Application.NetObjects.Access.GetDataSet(Application.Database.OLEDBConnection, "SELECT tblDaten.Ringnummer FROM tblDaten WHERE tblDaten.GUID_Daten IN (" & ObservationIDs.ToString & ") AND tblDaten.ID_AddIn=" & clsEnums.eAddIn.Beringungsdatei, 0, False, Nothing, True, 0)
+       oDataset = Application.NetObjects.Access.GetDataSet(Application.Database.OLEDBConnection, "SELECT tblDaten.Ringnummer FROM tblDaten WHERE tblDaten.GUID_Daten IN (" & ObservationIDs.ToString & ") AND tblDaten.ID_AddIn=" & clsEnums.eAddInType.BatBase, 0, False, Nothing, True, 0)
        ObservationIDs.Clear()
 
        ' A missing or empty result skips only this batch. The progress step below still runs.
@@ -634,7 +634,7 @@ Friend Class clsExport_MDB_BatBase
            If TargetValue.Trim = "" Then
              TargetValue = "NULL"
            Else
-             TargetValue = Standard.Components.clsGlobalFunctions.FormatGUID(TargetValue, Standard.BaseClasses.Enums.eDBMS.Access, ",", True)
+             TargetValue = Standard.Components.clsGlobalFunctions.FormatGUID(TargetValue, Standard.BaseClasses.Enums.eDBMS.eAccess, ",", True)
            End If
 
          Case "long", "double", "int"
@@ -732,7 +732,7 @@ Friend Class clsExport_MDB_BatBase
 
        If ObservationIDs.ToString.Length > Application.Database.MaxQueryLength OrElse i = Observations.Count - 1 Then
          ' In this mode observations without a ring number or date are not exported.
-         oDatasets.WhereClause = "tblDaten.GUID_Daten IN (" & ObservationIDs.ToString & ") AND NOT tblDaten.Ringnummer IS NULL AND NOT tblDaten.Datum IS NULL AND tblDaten.ID_AddIn=" & clsEnums.eAddIn.Beringungsdatei
+         oDatasets.WhereClause = "tblDaten.GUID_Daten IN (" & ObservationIDs.ToString & ") AND NOT tblDaten.Ringnummer IS NULL AND NOT tblDaten.Datum IS NULL AND tblDaten.ID_AddIn=" & clsEnums.eAddInType.BatBase
          oDataset = oDatasets.Dataset
          Call DoWork_Datasets(oDataset, lCountQueryItems)
          ObservationIDs.Clear()
@@ -773,7 +773,7 @@ Friend Class clsExport_MDB_BatBase
        If ObservationIDs.ToString.Length > Application.Database.MaxQueryLength Or i = _Ringnummern.Count - 1 Then
          ' Every dated record carrying one of these ring numbers is exported, including records
          ' that were not selected.
-         oDatasets.WhereClause = "tblDaten.Ringnummer IN (" & ObservationIDs.ToString & ") AND NOT tblDaten.Datum IS NULL AND tblDaten.ID_AddIn=" & clsEnums.eAddIn.Beringungsdatei
+         oDatasets.WhereClause = "tblDaten.Ringnummer IN (" & ObservationIDs.ToString & ") AND NOT tblDaten.Datum IS NULL AND tblDaten.ID_AddIn=" & clsEnums.eAddInType.BatBase
          oDataset = oDatasets.Dataset
          Call DoWork_Datasets(oDataset, lCountQueryItems)
          ObservationIDs.Clear()

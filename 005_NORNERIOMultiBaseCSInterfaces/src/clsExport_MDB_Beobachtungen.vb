@@ -63,7 +63,7 @@ Friend Class clsExport_MDB_Beobachtungen
 	''' <summary>
 	''' Beobachtungsids
 	''' </summary>
-	Public Property Observations() As NORNERIO.MultiBaseCS.BaseClasses.clsGUIDCollection = Nothing
+	Public Property Observations() As clsGUIDCollection = Nothing
 
 	''' <summary>
 	''' State
@@ -174,7 +174,7 @@ Friend Class clsExport_MDB_Beobachtungen
 	Public Sub New(ByVal Application As NORNERIO.MultiBaseCS.BaseClasses.clsApplication)
 		Me._Application = Application
 		' The collection starts empty, so StartExport sees a count of 0 rather than Nothing.
-		Observations = New NORNERIO.MultiBaseCS.BaseClasses.clsGUIDCollection(Me.Application)
+		Observations = New clsGUIDCollection(Me.Application)
 	End Sub
 
 	''' <summary>
@@ -413,7 +413,7 @@ Friend Class clsExport_MDB_Beobachtungen
 				' count in NumNoUsage, while selektiv and any other value are exported.
 				Select Case ID_Verwendung
 					'nicht zum Export
-					Case clsEnums.eVerwendung.ohne
+					Case clsEnums.eVerwendung.OhneEinschraenkung
 						_NumNoUsage = _NumNoUsage + 1
 						Continue For
 					'nur wenn behördeninterner Export

@@ -186,7 +186,7 @@ Public Class clsExport_MDB_Bundeslandvorkommen
         If System.IO.File.Exists(_FileName) Then
             Return False
         End If
-        _App.NetObjects.Access.CreateDatabase(_FileName, eDBMS.MicrosoftAccess, "")
+        _App.NetObjects.Access.CreateDatabase(_FileName, eDBMS.eAccess, "")
 
         _Cnn_MDB = _App.NetObjects.Access.ConnectDataBase_File(_FileName, "", False, False)
         If _Cnn_MDB Is Nothing Then
@@ -276,10 +276,10 @@ Public Class clsExport_MDB_Bundeslandvorkommen
             ' NZ turns database nulls into 0 or "", so every INSERT has a value for each
             ' column.
             strSQL.Append(clsGlobalFunctions.NZ(drData("ID_Art"), 0) & ", " &
-                          clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(drData("Art_Deutsch"), ""), True, True, "", eDBMS.None, False, False, False) & ", " &
-                          clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(drData("Art_Wissenschaftlich"), ""), True, True, "", eDBMS.None, False, False, False) & ", ")
-            strSQL.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(drData("Autor"), ""), True, True, "", eDBMS.None, False, False, False) & ", " &
-                          clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(drData("SystemCode"), ""), True, True, "", eDBMS.None, False, False, False) & ", " &
+                          clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(drData("Art_Deutsch"), ""), True, True, "", eDBMS.eUnbekannt, False, False, False) & ", " &
+                          clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(drData("Art_Wissenschaftlich"), ""), True, True, "", eDBMS.eUnbekannt, False, False, False) & ", ")
+            strSQL.Append(clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(drData("Autor"), ""), True, True, "", eDBMS.eUnbekannt, False, False, False) & ", " &
+                          clsGlobalFunctions.FormatValue(clsGlobalFunctions.NZ(drData("SystemCode"), ""), True, True, "", eDBMS.eUnbekannt, False, False, False) & ", " &
                           clsGlobalFunctions.NZ(drData("Anzahl_Gesamt"), 0) & ", " &
                           clsGlobalFunctions.NZ(drData("Anzahl_Ab_" & _Properties.Jahr), 0) & ", ")
             ' The presence flag follows the count from Jahr onward, not the total. A species

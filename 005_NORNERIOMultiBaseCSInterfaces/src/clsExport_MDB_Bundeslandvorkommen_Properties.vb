@@ -5,7 +5,7 @@ Imports NORNERIO.Standard.BaseClasses.Enums
 ''' </summary>
 Public Class clsExport_MDB_Bundeslandvorkommen_Properties
 
-    Public Property Bundesland As eBundeslaender = eBundeslaender.SH
+    Public Property Bundesland As eBundeslaender = eBundeslaender.Schleswig_Holstein
     Public Property Jahr As Integer = 0
 
 End Class

@@ -50,7 +50,7 @@ Public Class clsExport_Mark_BatBase_Properties
     ''' </summary>
     Public Property UseHalbjahre As Boolean
         Get
-            If Zeitraum_Beringung = BaseClasses.clsEnums.eBatBaseZeitraum.ganzesJahr And Zeitraum_Wiederfund = BaseClasses.clsEnums.eBatBaseZeitraum.ganzesJahr Then
+            If Zeitraum_Beringung = BaseClasses.clsEnums.eBatBaseZeitraum.Jahr And Zeitraum_Wiederfund = BaseClasses.clsEnums.eBatBaseZeitraum.Jahr Then
                 Return False
             ElseIf Zeitraum_Beringung = BaseClasses.clsEnums.eBatBaseZeitraum.Winter And Zeitraum_Wiederfund = BaseClasses.clsEnums.eBatBaseZeitraum.Winter Then
                 Return False

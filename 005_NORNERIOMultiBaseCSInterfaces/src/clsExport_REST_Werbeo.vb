@@ -1094,7 +1094,7 @@ Public Class clsExport_REST_Werbeo
                     ' part.
                     If _sbMerkmale.Length > 0 Then _sbMerkmale.Append("\n")
 
-                    _sbMerkmale.Append($"Einheit: {_App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Einheit, CStr(NZ(.Item("ID_Einheit"), 0)), BaseClasses.clsEnums.eSprache.Deutsch)}")
+                    _sbMerkmale.Append($"Einheit: {_App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Einheit, CStr(NZ(.Item("ID_Einheit"), 0)), BaseClasses.clsEnums.eSprache.German)}")
             End Select
         End With
 
@@ -1145,7 +1145,7 @@ Public Class clsExport_REST_Werbeo
                     ' Unlisted reproduction codes go into the remark as their German label.
                     If _sbMerkmale.Length > 0 Then _sbMerkmale.Append("\n")
 
-                    _sbMerkmale.Append($"Reproduktion: {_App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Reproduktion, CStr(NZ(.Item("ID_Reproduktion"), 0)), BaseClasses.clsEnums.eSprache.Deutsch)}")
+                    _sbMerkmale.Append($"Reproduktion: {_App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Reproduktion, CStr(NZ(.Item("ID_Reproduktion"), 0)), BaseClasses.clsEnums.eSprache.German)}")
             End Select
         End With
 

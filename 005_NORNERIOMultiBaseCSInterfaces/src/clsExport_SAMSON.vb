@@ -38,7 +38,7 @@ Friend Class clsExport_SAMSON
 #End Region ' Public Variables
     Private _XMLobj As System.Xml.XmlTextWriter = Nothing
     Private _FileName As String = ""
-    Private _Places As NORNERIO.MultiBaseCS.BaseClasses.clsGUIDCollection = Nothing
+    Private _Places As clsGUIDCollection = Nothing
     Private _NumToWork As Integer = 0
 
 #Region "Public Events"
@@ -300,7 +300,7 @@ Friend Class clsExport_SAMSON
             Dim OldBundesland As Integer = Application.System.Bundesland
             ' The region is switched only while clsFFHMonitoringOrt is being built. It must be set
             ' back on the next line, because anything run in between sees the other setting.
-            Application.System.Bundesland = NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.BY 'Dadurch wird abfragbar ob Art geschützt ist 20013
+            Application.System.Bundesland = NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Bayern 'Dadurch wird abfragbar ob Art geschützt ist 20013
             oMonitoringOrt = New clsFFHMonitoringOrt(Application, DR("ID_Art"), clsEnums.eFFHMode.Kartierung, GUID_Ort)
             Application.System.Bundesland = OldBundesland
             oFFHKBSItems = oMonitoringOrt.FFHKBSItems(Me.Properties.ExportYear)

@@ -106,7 +106,7 @@ Friend Class clsExport_Shape_BatBase
     End Property
 
     Public ReadOnly Property Application As BaseClasses.clsApplication = Nothing
-    Public Property Observations As BaseClasses.clsGUIDCollection = Nothing
+    Public Property Observations As clsGUIDCollection = Nothing
     Public Property WorkState As clsEnums.eExportState = clsEnums.eExportState.NoWork
 
     Public ReadOnly Property NumToWork As Integer
@@ -125,7 +125,7 @@ Friend Class clsExport_Shape_BatBase
 
         _Application = Application
         ' Starts with an empty collection; the caller fills it before StartExport.
-        _Observations = New BaseClasses.clsGUIDCollection(Me.Application)
+        _Observations = New clsGUIDCollection(Me.Application)
     End Sub
 
     ''' <summary>
@@ -631,8 +631,8 @@ Friend Class clsExport_Shape_BatBase
 
         Select Case ID_Geschlecht
 
-            Case BaseClasses.clsEnums.eGeschlecht.Erpel : Return "M"
-            Case BaseClasses.clsEnums.eGeschlecht.Ente : Return "W"
+            Case BaseClasses.clsEnums.eGeschlecht.Maennlich : Return "M"
+            Case BaseClasses.clsEnums.eGeschlecht.Weiblich : Return "W"
             Case Else : Return "U"
 
         End Select

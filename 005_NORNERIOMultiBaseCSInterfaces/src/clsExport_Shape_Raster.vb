@@ -19,7 +19,7 @@ Friend Class clsExport_Shape_Raster
     Private Const cRegistryName As String = "NORNERIO.MultiBaseCS.Interfaces"
 
     Private _FileName As String = ""
-    Private _Observations As BaseClasses.clsGUIDCollection = Nothing
+    Private _Observations As clsGUIDCollection = Nothing
 
     Private _App As BaseClasses.clsApplication = Nothing
     Private _FeatureSet_Points As DotSpatial.Data.FeatureSet = Nothing
@@ -103,11 +103,11 @@ Friend Class clsExport_Shape_Raster
         End Get
     End Property
 
-    Public Property Observations As BaseClasses.clsGUIDCollection
+    Public Property Observations As clsGUIDCollection
         Get
             Return _Observations
         End Get
-        Set(ByVal Value As BaseClasses.clsGUIDCollection)
+        Set(ByVal Value As clsGUIDCollection)
             _Observations = Value
         End Set
     End Property
@@ -140,7 +140,7 @@ Friend Class clsExport_Shape_Raster
     Public Sub New(ByVal Application As BaseClasses.clsApplication)
         MyBase.New()
         _App = Application
-        _Observations = New BaseClasses.clsGUIDCollection(_App)
+        _Observations = New clsGUIDCollection(_App)
 
     End Sub
 
@@ -305,40 +305,40 @@ Friend Class clsExport_Shape_Raster
 
             Select Case Properties.RasterModus
                 Case frmAssiExportShape.eRasterModus.Raster, frmAssiExportShape.eRasterModus.RasterArtenChildOnly
-                    _FeatureSet_Polygons.DataTable.Columns.Add(oFuncShp.GetShapeField("RasterID", Standard.GIS.clsFunctions.eShapeFieldType.stfVarchar, 0, 0))
-                    _FeatureSet_Polygons.DataTable.Columns.Add(oFuncShp.GetShapeField("RasterName", Standard.GIS.clsFunctions.eShapeFieldType.stfVarchar, 0, 0))
-                    _FeatureSet_Polygons.DataTable.Columns.Add(oFuncShp.GetShapeField("RasterWert", Standard.GIS.clsFunctions.eShapeFieldType.stfInteger, 0, 0))
+                    _FeatureSet_Polygons.DataTable.Columns.Add(oFuncShp.GetShapeField("RasterID", Standard.GIS.clsFunctions.eShapeFieldType.StringField, 0, 0))
+                    _FeatureSet_Polygons.DataTable.Columns.Add(oFuncShp.GetShapeField("RasterName", Standard.GIS.clsFunctions.eShapeFieldType.StringField, 0, 0))
+                    _FeatureSet_Polygons.DataTable.Columns.Add(oFuncShp.GetShapeField("RasterWert", Standard.GIS.clsFunctions.eShapeFieldType.IntegerField, 0, 0))
 
-                    _FeatureSet_Polygons.DataTable.Columns.Add(oFuncShp.GetShapeField("ArtDeutsch", Standard.GIS.clsFunctions.eShapeFieldType.stfVarchar, 0, 0))
-                    _FeatureSet_Polygons.DataTable.Columns.Add(oFuncShp.GetShapeField("ArtWissens", Standard.GIS.clsFunctions.eShapeFieldType.stfVarchar, 0, 0))
-                    _FeatureSet_Polygons.DataTable.Columns.Add(oFuncShp.GetShapeField("ID_Art", Standard.GIS.clsFunctions.eShapeFieldType.stfVarchar, 0, 0))
-                    _FeatureSet_Polygons.DataTable.Columns.Add(oFuncShp.GetShapeField("ErsteBeoba", Standard.GIS.clsFunctions.eShapeFieldType.stfVarchar, 0, 0))
-                    _FeatureSet_Polygons.DataTable.Columns.Add(oFuncShp.GetShapeField("ErstesJahr", Standard.GIS.clsFunctions.eShapeFieldType.stfInteger, 0, 0))
-                    _FeatureSet_Polygons.DataTable.Columns.Add(oFuncShp.GetShapeField("LetzteBeob", Standard.GIS.clsFunctions.eShapeFieldType.stfVarchar, 0, 0))
-                    _FeatureSet_Polygons.DataTable.Columns.Add(oFuncShp.GetShapeField("LetztesJah", Standard.GIS.clsFunctions.eShapeFieldType.stfInteger, 0, 0))
+                    _FeatureSet_Polygons.DataTable.Columns.Add(oFuncShp.GetShapeField("ArtDeutsch", Standard.GIS.clsFunctions.eShapeFieldType.StringField, 0, 0))
+                    _FeatureSet_Polygons.DataTable.Columns.Add(oFuncShp.GetShapeField("ArtWissens", Standard.GIS.clsFunctions.eShapeFieldType.StringField, 0, 0))
+                    _FeatureSet_Polygons.DataTable.Columns.Add(oFuncShp.GetShapeField("ID_Art", Standard.GIS.clsFunctions.eShapeFieldType.StringField, 0, 0))
+                    _FeatureSet_Polygons.DataTable.Columns.Add(oFuncShp.GetShapeField("ErsteBeoba", Standard.GIS.clsFunctions.eShapeFieldType.StringField, 0, 0))
+                    _FeatureSet_Polygons.DataTable.Columns.Add(oFuncShp.GetShapeField("ErstesJahr", Standard.GIS.clsFunctions.eShapeFieldType.IntegerField, 0, 0))
+                    _FeatureSet_Polygons.DataTable.Columns.Add(oFuncShp.GetShapeField("LetzteBeob", Standard.GIS.clsFunctions.eShapeFieldType.StringField, 0, 0))
+                    _FeatureSet_Polygons.DataTable.Columns.Add(oFuncShp.GetShapeField("LetztesJah", Standard.GIS.clsFunctions.eShapeFieldType.IntegerField, 0, 0))
 
-                    _FeatureSet_Polygons.DataTable.Columns.Add(oFuncShp.GetShapeField("AnzArten", Standard.GIS.clsFunctions.eShapeFieldType.stfInteger, 0, 0))
-                    _FeatureSet_Polygons.DataTable.Columns.Add(oFuncShp.GetShapeField("AnzBeobach", Standard.GIS.clsFunctions.eShapeFieldType.stfInteger, 0, 0))
-                    _FeatureSet_Polygons.DataTable.Columns.Add(oFuncShp.GetShapeField("AnzDummy", Standard.GIS.clsFunctions.eShapeFieldType.stfInteger, 0, 0))
-                    _FeatureSet_Polygons.DataTable.Columns.Add(oFuncShp.GetShapeField("AnzKeinNac", Standard.GIS.clsFunctions.eShapeFieldType.stfInteger, 0, 0))
+                    _FeatureSet_Polygons.DataTable.Columns.Add(oFuncShp.GetShapeField("AnzArten", Standard.GIS.clsFunctions.eShapeFieldType.IntegerField, 0, 0))
+                    _FeatureSet_Polygons.DataTable.Columns.Add(oFuncShp.GetShapeField("AnzBeobach", Standard.GIS.clsFunctions.eShapeFieldType.IntegerField, 0, 0))
+                    _FeatureSet_Polygons.DataTable.Columns.Add(oFuncShp.GetShapeField("AnzDummy", Standard.GIS.clsFunctions.eShapeFieldType.IntegerField, 0, 0))
+                    _FeatureSet_Polygons.DataTable.Columns.Add(oFuncShp.GetShapeField("AnzKeinNac", Standard.GIS.clsFunctions.eShapeFieldType.IntegerField, 0, 0))
 
                 Case Else
-                    _FeatureSet_Points.DataTable.Columns.Add(oFuncShp.GetShapeField("RasterID", Standard.GIS.clsFunctions.eShapeFieldType.stfVarchar, 0, 0))
-                    _FeatureSet_Points.DataTable.Columns.Add(oFuncShp.GetShapeField("RasterName", Standard.GIS.clsFunctions.eShapeFieldType.stfVarchar, 0, 0))
-                    _FeatureSet_Points.DataTable.Columns.Add(oFuncShp.GetShapeField("RasterWert", Standard.GIS.clsFunctions.eShapeFieldType.stfInteger, 0, 0))
+                    _FeatureSet_Points.DataTable.Columns.Add(oFuncShp.GetShapeField("RasterID", Standard.GIS.clsFunctions.eShapeFieldType.StringField, 0, 0))
+                    _FeatureSet_Points.DataTable.Columns.Add(oFuncShp.GetShapeField("RasterName", Standard.GIS.clsFunctions.eShapeFieldType.StringField, 0, 0))
+                    _FeatureSet_Points.DataTable.Columns.Add(oFuncShp.GetShapeField("RasterWert", Standard.GIS.clsFunctions.eShapeFieldType.IntegerField, 0, 0))
 
-                    _FeatureSet_Points.DataTable.Columns.Add(oFuncShp.GetShapeField("ArtDeutsch", Standard.GIS.clsFunctions.eShapeFieldType.stfVarchar, 0, 0))
-                    _FeatureSet_Points.DataTable.Columns.Add(oFuncShp.GetShapeField("ArtWissens", Standard.GIS.clsFunctions.eShapeFieldType.stfVarchar, 0, 0))
-                    _FeatureSet_Points.DataTable.Columns.Add(oFuncShp.GetShapeField("ID_Art", Standard.GIS.clsFunctions.eShapeFieldType.stfVarchar, 0, 0))
-                    _FeatureSet_Points.DataTable.Columns.Add(oFuncShp.GetShapeField("ErsteBeoba", Standard.GIS.clsFunctions.eShapeFieldType.stfVarchar, 0, 0))
-                    _FeatureSet_Points.DataTable.Columns.Add(oFuncShp.GetShapeField("ErstesJahr", Standard.GIS.clsFunctions.eShapeFieldType.stfInteger, 0, 0))
-                    _FeatureSet_Points.DataTable.Columns.Add(oFuncShp.GetShapeField("LetzteBeob", Standard.GIS.clsFunctions.eShapeFieldType.stfVarchar, 0, 0))
-                    _FeatureSet_Points.DataTable.Columns.Add(oFuncShp.GetShapeField("LetztesJah", Standard.GIS.clsFunctions.eShapeFieldType.stfInteger, 0, 0))
+                    _FeatureSet_Points.DataTable.Columns.Add(oFuncShp.GetShapeField("ArtDeutsch", Standard.GIS.clsFunctions.eShapeFieldType.StringField, 0, 0))
+                    _FeatureSet_Points.DataTable.Columns.Add(oFuncShp.GetShapeField("ArtWissens", Standard.GIS.clsFunctions.eShapeFieldType.StringField, 0, 0))
+                    _FeatureSet_Points.DataTable.Columns.Add(oFuncShp.GetShapeField("ID_Art", Standard.GIS.clsFunctions.eShapeFieldType.StringField, 0, 0))
+                    _FeatureSet_Points.DataTable.Columns.Add(oFuncShp.GetShapeField("ErsteBeoba", Standard.GIS.clsFunctions.eShapeFieldType.StringField, 0, 0))
+                    _FeatureSet_Points.DataTable.Columns.Add(oFuncShp.GetShapeField("ErstesJahr", Standard.GIS.clsFunctions.eShapeFieldType.IntegerField, 0, 0))
+                    _FeatureSet_Points.DataTable.Columns.Add(oFuncShp.GetShapeField("LetzteBeob", Standard.GIS.clsFunctions.eShapeFieldType.StringField, 0, 0))
+                    _FeatureSet_Points.DataTable.Columns.Add(oFuncShp.GetShapeField("LetztesJah", Standard.GIS.clsFunctions.eShapeFieldType.IntegerField, 0, 0))
 
-                    _FeatureSet_Points.DataTable.Columns.Add(oFuncShp.GetShapeField("AnzArten", Standard.GIS.clsFunctions.eShapeFieldType.stfInteger, 0, 0))
-                    _FeatureSet_Points.DataTable.Columns.Add(oFuncShp.GetShapeField("AnzBeobach", Standard.GIS.clsFunctions.eShapeFieldType.stfInteger, 0, 0))
-                    _FeatureSet_Points.DataTable.Columns.Add(oFuncShp.GetShapeField("AnzDummy", Standard.GIS.clsFunctions.eShapeFieldType.stfInteger, 0, 0))
-                    _FeatureSet_Points.DataTable.Columns.Add(oFuncShp.GetShapeField("AnzKeinNac", Standard.GIS.clsFunctions.eShapeFieldType.stfInteger, 0, 0))
+                    _FeatureSet_Points.DataTable.Columns.Add(oFuncShp.GetShapeField("AnzArten", Standard.GIS.clsFunctions.eShapeFieldType.IntegerField, 0, 0))
+                    _FeatureSet_Points.DataTable.Columns.Add(oFuncShp.GetShapeField("AnzBeobach", Standard.GIS.clsFunctions.eShapeFieldType.IntegerField, 0, 0))
+                    _FeatureSet_Points.DataTable.Columns.Add(oFuncShp.GetShapeField("AnzDummy", Standard.GIS.clsFunctions.eShapeFieldType.IntegerField, 0, 0))
+                    _FeatureSet_Points.DataTable.Columns.Add(oFuncShp.GetShapeField("AnzKeinNac", Standard.GIS.clsFunctions.eShapeFieldType.IntegerField, 0, 0))
             End Select
 
 

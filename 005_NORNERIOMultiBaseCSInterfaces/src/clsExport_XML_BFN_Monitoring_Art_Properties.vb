@@ -19,7 +19,7 @@ Public Class clsExport_XML_BFN_Monitoring_Art_Properties
         Set(value As eBundeslaender)
             _Bundesland = value
             ' A value set as BLI_Nordseewasser reads back as SH.
-            If _Bundesland = eBundeslaender.BLI_Nordseewasser Then _Bundesland = eBundeslaender.SH
+            If _Bundesland = eBundeslaender.BLI_Nordseewasser Then _Bundesland = eBundeslaender.Schleswig_Holstein
         End Set
         Get
             Return _Bundesland

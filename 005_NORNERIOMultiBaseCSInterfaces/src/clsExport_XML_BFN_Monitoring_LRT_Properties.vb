@@ -32,6 +32,6 @@ Public Class clsExport_XML_BFN_Monitoring_LRT_Properties
 
   Private _Year As Integer = 0
   Property ID_LRT As Integer = 0
-  Private _Bundesland As Enums.eBundeslaender = Enums.eBundeslaender.keine
+  Private _Bundesland As Enums.eBundeslaender = Enums.eBundeslaender.None
 
 End Class

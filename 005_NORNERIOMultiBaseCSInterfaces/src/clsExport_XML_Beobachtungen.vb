@@ -1024,7 +1024,7 @@ Friend Class clsExport_XML_Beobachtungen
                                         ' The exported precision is the one actually applied
                                         ' (intGenauigkeit). It stays 1 whenever release rules are
                                         ' off, whatever the record stores.
-                                        strFieldData = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Herausgabegenauigkeit, intGenauigkeit, eSprache.Deutsch)
+                                        strFieldData = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Herausgabegenauigkeit, intGenauigkeit, eSprache.German)
 
                                         If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.KML Then
 
@@ -1335,22 +1335,22 @@ Friend Class clsExport_XML_Beobachtungen
 
                                             If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.KML Then
 
-                                                AddToKMLDescription(oShapeField.ExcelFieldName, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Genauigkeit_Anzahl, CInt(NZ(oDataRow.Item("ID_GenauigkeitAnzahl"), 0)), eSprache.Deutsch), oKMLDescription)
+                                                AddToKMLDescription(oShapeField.ExcelFieldName, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.GenauigkeitAnzahl, CInt(NZ(oDataRow.Item("ID_GenauigkeitAnzahl"), 0)), eSprache.German), oKMLDescription)
                                             End If
 
                                             If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML_2 Then
 
-                                                WriteElement("myns:" & oShapeField.ExcelFieldName, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Genauigkeit_Anzahl, CInt(NZ(oDataRow.Item("ID_GenauigkeitAnzahl"), 0)), eSprache.Deutsch))
+                                                WriteElement("myns:" & oShapeField.ExcelFieldName, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.GenauigkeitAnzahl, CInt(NZ(oDataRow.Item("ID_GenauigkeitAnzahl"), 0)), eSprache.German))
                                             End If
 
                                             If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GPX Then
 
-                                                WriteElement(oShapeField.ExcelFieldName, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Genauigkeit_Anzahl, CInt(NZ(oDataRow.Item("ID_GenauigkeitAnzahl"), 0)), eSprache.Deutsch))
+                                                WriteElement(oShapeField.ExcelFieldName, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.GenauigkeitAnzahl, CInt(NZ(oDataRow.Item("ID_GenauigkeitAnzahl"), 0)), eSprache.German))
                                             End If
 
                                             If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.XML Then
 
-                                                WriteElement(oShapeField.ExcelFieldName, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Genauigkeit_Anzahl, CInt(NZ(oDataRow.Item("ID_GenauigkeitAnzahl"), 0)), eSprache.Deutsch))
+                                                WriteElement(oShapeField.ExcelFieldName, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.GenauigkeitAnzahl, CInt(NZ(oDataRow.Item("ID_GenauigkeitAnzahl"), 0)), eSprache.German))
                                             End If
                                         End If
 
@@ -1360,22 +1360,22 @@ Friend Class clsExport_XML_Beobachtungen
 
                                             If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.KML Then
 
-                                                AddToKMLDescription(oShapeField.ExcelFieldName, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.GenauigkeitDatum, CInt(NZ(oDataRow.Item("ID_GenauigkeitDatum"), 0)), eSprache.Deutsch), oKMLDescription)
+                                                AddToKMLDescription(oShapeField.ExcelFieldName, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.GenauigkeitDatum, CInt(NZ(oDataRow.Item("ID_GenauigkeitDatum"), 0)), eSprache.German), oKMLDescription)
                                             End If
 
                                             If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GML_2 Then
 
-                                                WriteElement("myns:" & oShapeField.ExcelFieldName, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.GenauigkeitDatum, CInt(NZ(oDataRow.Item("ID_GenauigkeitDatum"), 0)), eSprache.Deutsch))
+                                                WriteElement("myns:" & oShapeField.ExcelFieldName, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.GenauigkeitDatum, CInt(NZ(oDataRow.Item("ID_GenauigkeitDatum"), 0)), eSprache.German))
                                             End If
 
                                             If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.GPX Then
 
-                                                WriteElement(oShapeField.ExcelFieldName, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.GenauigkeitDatum, CInt(NZ(oDataRow.Item("ID_GenauigkeitDatum"), 0)), eSprache.Deutsch))
+                                                WriteElement(oShapeField.ExcelFieldName, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.GenauigkeitDatum, CInt(NZ(oDataRow.Item("ID_GenauigkeitDatum"), 0)), eSprache.German))
                                             End If
 
                                             If _Properties.Export_Type = eExport_XML_Beobachtungen_Type.XML Then
 
-                                                WriteElement(oShapeField.ExcelFieldName, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.GenauigkeitDatum, CInt(NZ(oDataRow.Item("ID_GenauigkeitDatum"), 0)), eSprache.Deutsch))
+                                                WriteElement(oShapeField.ExcelFieldName, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.GenauigkeitDatum, CInt(NZ(oDataRow.Item("ID_GenauigkeitDatum"), 0)), eSprache.German))
                                             End If
 
                                         End If

@@ -745,7 +745,7 @@ Public Class clsHerausgabe
                                     ' Oracle and PostgreSQL compare LIKE case-sensitively, so
                                     ' both sides are upper-cased there to match the other
                                     ' engines.
-                                    Case Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+                                    Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
                                         oStringBuilder.Append("UPPER(BNatSchG) LIKE UPPER('" & s.Replace("'", "''") & "')")
                                     Case Else
                                         oStringBuilder.Append("BNatSchG LIKE '" & s.Replace("'", "''") & "'")
@@ -762,7 +762,7 @@ Public Class clsHerausgabe
                                 If oStringBuilder.Length > 0 Then oStringBuilder.Append(" OR ")
 
                                 Select Case _App.Database.DBMS
-                                    Case Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+                                    Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
                                         oStringBuilder.Append("UPPER(FFH) LIKE UPPER('" & s.Replace("'", "''") & "')")
                                     Case Else
                                         oStringBuilder.Append("FFH LIKE '" & s.Replace("'", "''") & "'")
@@ -779,7 +779,7 @@ Public Class clsHerausgabe
                                 If oStringBuilder.Length > 0 Then oStringBuilder.Append(" OR ")
 
                                 Select Case _App.Database.DBMS
-                                    Case Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+                                    Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
                                         oStringBuilder.Append("UPPER(RL" & CInt(_App.System.Bundesland) & ") LIKE UPPER('" & s.Replace("'", "''") & "')")
                                     Case Else
                                         oStringBuilder.Append("RL" & CInt(_App.System.Bundesland) & " LIKE '" & s.Replace("'", "''") & "'")
@@ -1156,14 +1156,14 @@ Public Class clsHerausgabe
 
             'Filter erstellen
             Select Case _App.Database.DBMS
-                Case Enums.eDBMS.MSAccess
+                Case Enums.eDBMS.eAccess
                     ' The NULL-or-empty test differs by engine. Oracle stores '' as NULL, so
                     ' NVL maps NULL to a single space and compares with that. The fallback
                     ' branch tests IS NULL only, so empty strings count as set there.
                     sFilterFFH = "tblDaten.ID_Art IN (SELECT tblArten.ID_ART FROM tblArten WHERE NOT ISNULL(tblArten.RL" & CInt(_App.System.Bundesland) & ",'') = '' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT ISNULL(tblArten.FFH,'') = '' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT ISNULL(tblArten.BNATSCHG,'') = '')"
-                Case Enums.eDBMS.Oracle
+                Case Enums.eDBMS.eOracle
                     sFilterFFH = "tblDaten.ID_Art IN (SELECT tblArten.ID_ART FROM tblArten WHERE NOT NVL(tblArten.RL" & CInt(_App.System.Bundesland) & ",' ') = ' ' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT NVL(tblArten.FFH,' ') = ' ' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT NVL(tblArten.BNATSCHG,' ') = ' ')"
-                Case Enums.eDBMS.PostgreSQL
+                Case Enums.eDBMS.ePostGreSQL
                     sFilterFFH = "tblDaten.ID_Art IN (SELECT tblArten.ID_ART FROM tblArten WHERE NOT COALESCE(tblArten.RL" & CInt(_App.System.Bundesland) & ",'') = '' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT COALESCE(tblArten.FFH,'') = '' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT COALESCE(tblArten.BNATSCHG,'') = '')"
                 Case Else
                     sFilterFFH = "tblDaten.ID_Art IN (SELECT tblArten.ID_ART FROM tblArten WHERE NOT tblArten.RL" & CInt(_App.System.Bundesland) & " IS NULL OR NOT tblArten.FFH IS NULL OR NOT tblArten.BNATSCHG IS NULL)"
@@ -1344,11 +1344,11 @@ Public Class clsHerausgabe
 
             'Filter erstellen
             Select Case _App.Database.DBMS
-                Case Enums.eDBMS.MSAccess
+                Case Enums.eDBMS.eAccess
                     sFilterFFH = "tblDaten.ID_Art IN (SELECT tblArten.ID_ART FROM tblArten WHERE NOT ISNULL(tblArten.RL" & CInt(_App.System.Bundesland) & ",'') = '' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT ISNULL(tblArten.FFH,'') = '' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT ISNULL(tblArten.BNATSCHG,'') = '')"
-                Case Enums.eDBMS.Oracle
+                Case Enums.eDBMS.eOracle
                     sFilterFFH = "tblDaten.ID_Art IN (SELECT tblArten.ID_ART FROM tblArten WHERE NOT NVL(tblArten.RL" & CInt(_App.System.Bundesland) & ",' ') = ' ' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT NVL(tblArten.FFH,' ') = ' ' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT NVL(tblArten.BNATSCHG,' ') = ' ')"
-                Case Enums.eDBMS.PostgreSQL
+                Case Enums.eDBMS.ePostGreSQL
                     sFilterFFH = "tblDaten.ID_Art IN (SELECT tblArten.ID_ART FROM tblArten WHERE NOT COALESCE(tblArten.RL" & CInt(_App.System.Bundesland) & ",'') = '' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT COALESCE(tblArten.FFH,'') = '' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT COALESCE(tblArten.BNATSCHG,'') = '')"
                 Case Else
                     sFilterFFH = "tblDaten.ID_Art IN (SELECT tblArten.ID_ART FROM tblArten WHERE NOT tblArten.RL" & CInt(_App.System.Bundesland) & " IS NULL OR NOT tblArten.FFH IS NULL OR NOT tblArten.BNATSCHG IS NULL)"
@@ -1518,11 +1518,11 @@ Public Class clsHerausgabe
 
             'Filter erstellen
             Select Case _App.Database.DBMS
-                Case Enums.eDBMS.MSAccess
+                Case Enums.eDBMS.eAccess
                     sFilterFFH = "tblDaten.ID_Art IN (SELECT tblArten.ID_ART FROM tblArten WHERE NOT ISNULL(tblArten.RL" & CInt(_App.System.Bundesland) & ",'') = '' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT ISNULL(tblArten.FFH,'') = '' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT ISNULL(tblArten.BNATSCHG,'') = '')"
-                Case Enums.eDBMS.Oracle
+                Case Enums.eDBMS.eOracle
                     sFilterFFH = "tblDaten.ID_Art IN (SELECT tblArten.ID_ART FROM tblArten WHERE NOT NVL(tblArten.RL" & CInt(_App.System.Bundesland) & ",' ') = ' ' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT NVL(tblArten.FFH,' ') = ' ' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT NVL(tblArten.BNATSCHG,' ') = ' ')"
-                Case Enums.eDBMS.PostgreSQL
+                Case Enums.eDBMS.ePostGreSQL
                     sFilterFFH = "tblDaten.ID_Art IN (SELECT tblArten.ID_ART FROM tblArten WHERE NOT COALESCE(tblArten.RL" & CInt(_App.System.Bundesland) & ",'') = '' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT COALESCE(tblArten.FFH,'') = '' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT COALESCE(tblArten.BNATSCHG,'') = '')"
                 Case Else
                     sFilterFFH = "tblDaten.ID_Art IN (SELECT tblArten.ID_ART FROM tblArten WHERE NOT tblArten.RL" & CInt(_App.System.Bundesland) & " IS NULL OR NOT tblArten.FFH IS NULL OR NOT tblArten.BNATSCHG IS NULL)"
@@ -1691,11 +1691,11 @@ Public Class clsHerausgabe
 
             'SQL erstellen
             Select Case _App.Database.DBMS
-                Case Enums.eDBMS.MSAccess
+                Case Enums.eDBMS.eAccess
                     sFilterFFH = "tblDaten.ID_Art IN (SELECT tblArten.ID_ART FROM tblArten WHERE NOT ISNULL(tblArten.RL" & CInt(_App.System.Bundesland) & ",'') = '' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT ISNULL(tblArten.FFH,'') = '' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT ISNULL(tblArten.BNATSCHG,'') = '')"
-                Case Enums.eDBMS.Oracle
+                Case Enums.eDBMS.eOracle
                     sFilterFFH = "tblDaten.ID_Art IN (SELECT tblArten.ID_ART FROM tblArten WHERE NOT NVL(tblArten.RL" & CInt(_App.System.Bundesland) & ",' ') = ' ' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT NVL(tblArten.FFH,' ') = ' ' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT NVL(tblArten.BNATSCHG,' ') = ' ')"
-                Case Enums.eDBMS.PostgreSQL
+                Case Enums.eDBMS.ePostGreSQL
                     sFilterFFH = "tblDaten.ID_Art IN (SELECT tblArten.ID_ART FROM tblArten WHERE NOT COALESCE(tblArten.RL" & CInt(_App.System.Bundesland) & ",'') = '' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT COALESCE(tblArten.FFH,'') = '' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT COALESCE(tblArten.BNATSCHG,'') = '')"
                 Case Else
                     sFilterFFH = "tblDaten.ID_Art IN (SELECT tblArten.ID_ART FROM tblArten WHERE NOT tblArten.RL" & CInt(_App.System.Bundesland) & " IS NULL OR NOT tblArten.FFH IS NULL OR NOT tblArten.BNATSCHG IS NULL)"

@@ -323,11 +323,11 @@ Public Class clsRingnummernDataBeobachtung
       Dim VglTxt As String = Me.Region.Replace("(Deutschland)", "").Trim.ToLower
       ' Both spellings, with hyphen or space and with ü or ue, are accepted where listed.
       If VglTxt = "Sachsen".Trim.ToLower Then Return Standard.BaseClasses.Enums.eBundeslaender.Sachsen
-      If VglTxt = "Mecklenburg-Vorpommern".Trim.ToLower OrElse VglTxt = "Mecklenburg Vorpommern".Trim.ToLower Then Return Standard.BaseClasses.Enums.eBundeslaender.MecklenburgVorpommern
+      If VglTxt = "Mecklenburg-Vorpommern".Trim.ToLower OrElse VglTxt = "Mecklenburg Vorpommern".Trim.ToLower Then Return Standard.BaseClasses.Enums.eBundeslaender.Mecklenburg_Vorpommern
 
-      If VglTxt = "Sachsen-Anhalt".Trim.ToLower OrElse VglTxt = "Sachsen Anhalt".Trim.ToLower Then Return Standard.BaseClasses.Enums.eBundeslaender.SachsenAnhalt
+      If VglTxt = "Sachsen-Anhalt".Trim.ToLower OrElse VglTxt = "Sachsen Anhalt".Trim.ToLower Then Return Standard.BaseClasses.Enums.eBundeslaender.Sachsen_Anhalt
       If VglTxt = "Berlin".Trim.ToLower Then Return Standard.BaseClasses.Enums.eBundeslaender.Berlin
-      If VglTxt = "Thüringen".Trim.ToLower OrElse VglTxt = "Thueringen".Trim.ToLower Then Return Standard.BaseClasses.Enums.eBundeslaender.Thueringen
+      If VglTxt = "Thüringen".Trim.ToLower OrElse VglTxt = "Thueringen".Trim.ToLower Then Return Standard.BaseClasses.Enums.eBundeslaender.Thüringen
       If VglTxt = "Brandenburg".Trim.ToLower Then Return Standard.BaseClasses.Enums.eBundeslaender.Brandenburg
 
 
@@ -345,7 +345,7 @@ Public Class clsRingnummernDataBeobachtung
       If VglTxt = "Deutschland" Then Return Standard.BaseClasses.Enums.eBundeslaender.Deutschland
 
       ' Empty or unrecognised regions, including foreign ones, end up here.
-      Return Standard.BaseClasses.Enums.eBundeslaender.Ohne_Zuordnung
+      Return Standard.BaseClasses.Enums.eBundeslaender.None
 
     End Get
   End Property

@@ -52,7 +52,7 @@ Partial Public Class clsImport
 						Return clsEnums.eImportResult.Cancel
 					End If
 
-					If Not Application.Database.DBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLServer Then
+					If Not Application.Database.DBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer Then
 						MessageBox.Show("Dieser Import ist nur mit einer SQL Server Datenbank-Anbindung möglich.", Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 						Application.BusyEnd("Import")
 						Return clsEnums.eImportResult.Cancel
@@ -62,7 +62,7 @@ Partial Public Class clsImport
 			Select Case Me.Type
 				Case clsEnums.eImportTypes.MBRef_Referenzlistenupdate
 					Select Case Application.Database.DBMS
-						Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLServer, NORNERIO.Standard.BaseClasses.Enums.eDBMS.PostgreSQL
+						Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer, NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
 							If Application.Optionen.UserManagementSettings.UseLogin Then
 								' The comparison relies on the order of the eUserGroup values:
 								' any group below Member is refused. The check runs only on
@@ -403,11 +403,11 @@ Partial Public Class clsImport
 				' DATEPART for SQLDatabase, and YEAR() for every other DBMS. A DBMS whose SQL
 				' has no YEAR function needs its own case here.
 				Select Case Me.Properties_Import_MBCS_MultiBaseCS.DataBase.DBMS
-					Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access
+					Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess
 						intAnzQuestionableObjects += Application.NetObjects.Access.DCount(Me.Properties_Import_MBCS_MultiBaseCS.DataBase.OLEDBConnection, "*", "tblDaten", "Datum < #01/01/1753#", 0, Me.Properties_Import_MBCS_MultiBaseCS.DataBase.OLEDBTransaction, True)
 						intAnzQuestionableObjects += Application.NetObjects.Access.DCount(Me.Properties_Import_MBCS_MultiBaseCS.DataBase.OLEDBConnection, "*", "tblTrash", "Datum < #01/01/1753#", 0, Me.Properties_Import_MBCS_MultiBaseCS.DataBase.OLEDBTransaction, True)
 
-					Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLDatabase
+					Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
 						intAnzQuestionableObjects += Application.NetObjects.Access.DCount(Me.Properties_Import_MBCS_MultiBaseCS.DataBase.OLEDBConnection, "*", "tblDaten", "DATEPART(year, Datum) < 1753", 0, Me.Properties_Import_MBCS_MultiBaseCS.DataBase.OLEDBTransaction, True)
 						intAnzQuestionableObjects += Application.NetObjects.Access.DCount(Me.Properties_Import_MBCS_MultiBaseCS.DataBase.OLEDBConnection, "*", "tblTrash", "DATEPART(year, Datum) < 1753", 0, Me.Properties_Import_MBCS_MultiBaseCS.DataBase.OLEDBTransaction, True)
 
@@ -446,7 +446,7 @@ Partial Public Class clsImport
 				Select Case Application.Version.AppType
 					Case clsEnums.eAppType.Import
 						Select Case Application.Database.DBMS
-							Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLServer, NORNERIO.Standard.BaseClasses.Enums.eDBMS.PostgreSQL, NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle
+							Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer, NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
 								If Application.Import_Start() = False Then
 									Application.BusyEnd("Import")
 									MessageBox.Show("Auf Ihrer Datenbank kann derzeit keine Transaktion gestartet werden." & vbNewLine & vbNewLine & "Bitte prüfen Sie, ob weitere Benutzer an der Datenbank angemeldet sind, oder bereits ein anderer Import läuft.", Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -473,7 +473,7 @@ Partial Public Class clsImport
 			Select Case Me.Type
 				Case clsEnums.eImportTypes.Ornitho, clsEnums.eImportTypes.FlorWin, clsEnums.eImportTypes.FloraMV, clsEnums.eImportTypes.Excel_Beobachtungen, clsEnums.eImportTypes.Excel_Fischartenkataster, clsEnums.eImportTypes.Excel_BatBase, clsEnums.eImportTypes.MBCS_MultiBaseCS, clsEnums.eImportTypes.MBCS_MultiBaseCS_Database, clsEnums.eImportTypes.Images, clsEnums.eImportTypes.Access_Beobachtungen, clsEnums.eImportTypes.WinArt, clsEnums.eImportTypes.Insectis, clsEnums.eImportTypes.MBCS_ORM, clsEnums.eImportTypes.REST_Naturgucker, clsEnums.eImportTypes.REST_Ornitho, clsEnums.eImportTypes.File_Beobachtungen, clsEnums.eImportTypes.REST_InSax, clsEnums.eImportTypes.Cloud, clsEnums.eImportTypes.REST_Werbeo, clsEnums.eImportTypes.REST_Artenfinder, clsEnums.eImportTypes.Biofliege, clsEnums.eImportTypes.DarwinCore
 					Select Case Application.Database.DBMS
-						Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLServer, NORNERIO.Standard.BaseClasses.Enums.eDBMS.PostgreSQL, NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle
+						Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer, NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
 							' The progress window is shown only on server databases. Elsewhere
 							' objFrmProgress stays Nothing and the update runs without one.
 							objFrmProgress = New NORNERIO.Standard.Components.Forms.frmProgress(False, Application.Version.AppTitle, 0, 100, 1)
@@ -494,7 +494,7 @@ Partial Public Class clsImport
 					Application.NetObjects.Access.UpdateFieldValue(Application.Database.OLEDBConnection, "tblDaten", "Flag_LastImport", "0", "Flag_LastImport=1 AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)", 5000, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, objFrmProgress, True)
 
 					Select Case Application.Database.DBMS
-						Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLServer, NORNERIO.Standard.BaseClasses.Enums.eDBMS.PostgreSQL, NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle
+						Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer, NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
 							If objFrmProgress IsNot Nothing Then
 								objFrmProgress.CloseProgress()
 								objFrmProgress.Dispose()

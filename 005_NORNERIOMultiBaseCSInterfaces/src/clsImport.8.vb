@@ -200,7 +200,7 @@ Partial Public Class clsImport
                 _Assi_ImportMBCS = New Assistents.frmAssiImportMBCS(Application)
                 With _Assi_ImportMBCS
                     Select Case Application.Database.DBMS
-                        Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access_MDB, NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access_ACCDB, NORNERIO.Standard.BaseClasses.Enums.eDBMS.PostgreSQL
+                        Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                             ' Access (MDB and ACCDB) and PostgreSQL targets get ImportAsBulk.
                             ' Every other DBMS has it switched off.
                             Properties_Import_MBCS_MultiBaseCS.ImportAsBulk = True

@@ -402,7 +402,7 @@ Public Class clsImport_Cloud
 						If _GUID_Atlas.Count = 0 Then Exit While
 						For n As Integer = _GUID_Atlas.Count - 1 To 0 Step -1
 							If sbIDs.Length > 0 Then sbIDs.Append(",")
-							sbIDs.Append(FormatGUID(_GUID_Atlas(n), Enums.eDBMS.MsSQL, ",", True))
+							sbIDs.Append(FormatGUID(_GUID_Atlas(n), Enums.eDBMS.eSQLServer, ",", True))
 							_GUID_Atlas.RemoveAt(n)
 							' A batch closes once the ID text passes 4000 characters, so one
 							' batch can be up to one GUID longer than that. GUIDs are taken
@@ -438,7 +438,7 @@ Public Class clsImport_Cloud
 						If _GUID_Sammlung.Count = 0 Then Exit While
 						For n As Integer = _GUID_Sammlung.Count - 1 To 0 Step -1
 							If sbIDs.Length > 0 Then sbIDs.Append(",")
-							sbIDs.Append(FormatGUID(_GUID_Sammlung(n), Enums.eDBMS.MsSQL, ",", True))
+							sbIDs.Append(FormatGUID(_GUID_Sammlung(n), Enums.eDBMS.eSQLServer, ",", True))
 							_GUID_Sammlung.RemoveAt(n)
 							If sbIDs.Length > 4000 Then Exit For
 						Next
@@ -470,7 +470,7 @@ Public Class clsImport_Cloud
 								Me.Counter_Locked_Add(clsTables.eTables.tblHerkunft)
 							Else
 								If sbIDs.Length > 0 Then sbIDs.Append(",")
-								sbIDs.Append(FormatGUID(_GUID_Herkunft(n), Enums.eDBMS.MsSQL, ",", True))
+								sbIDs.Append(FormatGUID(_GUID_Herkunft(n), Enums.eDBMS.eSQLServer, ",", True))
 								_GUID_Herkunft.RemoveAt(n)
 								If sbIDs.Length > 4000 Then Exit For
 							End If
@@ -498,7 +498,7 @@ Public Class clsImport_Cloud
 						If _GUID_Datenbankherkunft.Count = 0 Then Exit While
 						For n As Integer = _GUID_Datenbankherkunft.Count - 1 To 0 Step -1
 							If sbIDs.Length > 0 Then sbIDs.Append(",")
-							sbIDs.Append(FormatGUID(_GUID_Datenbankherkunft(n), Enums.eDBMS.MsSQL, ",", True))
+							sbIDs.Append(FormatGUID(_GUID_Datenbankherkunft(n), Enums.eDBMS.eSQLServer, ",", True))
 							_GUID_Datenbankherkunft.RemoveAt(n)
 							If sbIDs.Length > 4000 Then Exit For
 						Next
@@ -525,7 +525,7 @@ Public Class clsImport_Cloud
 						If _GUID_MonitoringDaten.Count = 0 Then Exit While
 						For n As Integer = _GUID_MonitoringDaten.Count - 1 To 0 Step -1
 							If sbIDs.Length > 0 Then sbIDs.Append(",")
-							sbIDs.Append(FormatGUID(_GUID_MonitoringDaten(n), Enums.eDBMS.MsSQL, ",", True))
+							sbIDs.Append(FormatGUID(_GUID_MonitoringDaten(n), Enums.eDBMS.eSQLServer, ",", True))
 							_GUID_MonitoringDaten.RemoveAt(n)
 							If sbIDs.Length > 4000 Then Exit For
 						Next
@@ -552,7 +552,7 @@ Public Class clsImport_Cloud
 						If _GUID_Aufnahme.Count = 0 Then Exit While
 						For n As Integer = _GUID_Aufnahme.Count - 1 To 0 Step -1
 							If sbIDs.Length > 0 Then sbIDs.Append(",")
-							sbIDs.Append(FormatGUID(_GUID_Aufnahme(n), Enums.eDBMS.MsSQL, ",", True))
+							sbIDs.Append(FormatGUID(_GUID_Aufnahme(n), Enums.eDBMS.eSQLServer, ",", True))
 							_GUID_Aufnahme.RemoveAt(n)
 							If sbIDs.Length > 4000 Then Exit For
 						Next
@@ -587,7 +587,7 @@ Public Class clsImport_Cloud
 								Me.Counter_Locked_Add(clsTables.eTables.tblHerkunft)
 							Else
 								If sbIDs.Length > 0 Then sbIDs.Append(",")
-								sbIDs.Append(FormatGUID(_GUID_Orte(n), Enums.eDBMS.MsSQL, ",", True))
+								sbIDs.Append(FormatGUID(_GUID_Orte(n), Enums.eDBMS.eSQLServer, ",", True))
 								_GUID_Orte.RemoveAt(n)
 								If sbIDs.Length > 4000 Then Exit For
 							End If
@@ -619,7 +619,7 @@ Public Class clsImport_Cloud
 						If _GUID_Regionen.Count = 0 Then Exit While
 						For n As Integer = _GUID_Regionen.Count - 1 To 0 Step -1
 							If sbIDs.Length > 0 Then sbIDs.Append(",")
-							sbIDs.Append(FormatGUID(_GUID_Regionen(n), Enums.eDBMS.MsSQL, ",", True))
+							sbIDs.Append(FormatGUID(_GUID_Regionen(n), Enums.eDBMS.eSQLServer, ",", True))
 							_GUID_Regionen.RemoveAt(n)
 							If sbIDs.Length > 4000 Then Exit For
 						Next
@@ -651,7 +651,7 @@ Public Class clsImport_Cloud
 								Me.Counter_Locked_Add(clsTables.eTables.tblHerkunft)
 							Else
 								If sbIDs.Length > 0 Then sbIDs.Append(",")
-								sbIDs.Append(FormatGUID(_GUID_Beobachter(n), Enums.eDBMS.MsSQL, ",", True))
+								sbIDs.Append(FormatGUID(_GUID_Beobachter(n), Enums.eDBMS.eSQLServer, ",", True))
 								_GUID_Beobachter.RemoveAt(n)
 								If sbIDs.Length > 4000 Then Exit For
 							End If
@@ -681,7 +681,7 @@ Public Class clsImport_Cloud
 						If _GUID_Files.Count = 0 Then Exit While
 						For n As Integer = _GUID_Files.Count - 1 To 0 Step -1
 							If sbIDs.Length > 0 Then sbIDs.Append(",")
-							sbIDs.Append(FormatGUID(_GUID_Files(n), Enums.eDBMS.MsSQL, ",", True))
+							sbIDs.Append(FormatGUID(_GUID_Files(n), Enums.eDBMS.eSQLServer, ",", True))
 							_GUID_Files.RemoveAt(n)
 							If sbIDs.Length > 4000 Then Exit For
 						Next
@@ -710,7 +710,7 @@ Public Class clsImport_Cloud
 						If _GUID_Literatur.Count = 0 Then Exit While
 						For n As Integer = _GUID_Literatur.Count - 1 To 0 Step -1
 							If sbIDs.Length > 0 Then sbIDs.Append(",")
-							sbIDs.Append(FormatGUID(_GUID_Literatur(n), Enums.eDBMS.MsSQL, ",", True))
+							sbIDs.Append(FormatGUID(_GUID_Literatur(n), Enums.eDBMS.eSQLServer, ",", True))
 							_GUID_Literatur.RemoveAt(n)
 							If sbIDs.Length > 4000 Then Exit For
 						Next

@@ -901,7 +901,7 @@ Public Class clsImport_DarwinCore
             Select Case Application.Database.DBMS
                 ' PostgreSQL and Oracle compare upper-cased names; other systems use the
                 ' database's own LIKE comparison.
-                Case eDBMS.PostgreSQL, eDBMS.ORACLE11
+                Case eDBMS.ePostGreSQL, eDBMS.eOracle
                     'Suche nach der wissenschaftlichen Bezeichnung:
                     If _Mapping_Arten_Founded.ContainsKey(sTemp.Trim) = False Then
                         GetIDArt = clsGlobalFunctions.NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_Art", "tblArten", "LTRIM(RTRIM(UPPER(Art_wissenschaftlich))) LIKE UPPER('" & sTemp.Trim().Replace("'", "''") & "')", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), 0)
@@ -923,7 +923,7 @@ Public Class clsImport_DarwinCore
 
             'Wurde die Art nicht gefunden, so suchen wir nach der dt. Bezeichnung:
             Select Case Application.Database.DBMS
-                Case eDBMS.PostgreSQL, eDBMS.ORACLE11
+                Case eDBMS.ePostGreSQL, eDBMS.eOracle
                     'In der dt. Bezeichnung:
                     If _Mapping_Arten_Founded.ContainsKey(sTemp.Trim) = False Then
                         GetIDArt = clsGlobalFunctions.NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_Art", "tblArten", "LTRIM(RTRIM(UPPER(Art_Deutsch))) LIKE UPPER('" & sTemp.Trim().Replace("'", "''") & "')", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), 0)

@@ -339,7 +339,7 @@ Public Class clsImport_Excel_BatBase
 						' case. The other branch relies on the database's own LIKE collation.
 						' Single quotes are doubled in every branch so the text stays inside
 						' the literal.
-						Case Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+						Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
 							' Only observers with ID_Personentyp=1 whose Flag_Deleted is NULL
 							' or 0 can match.
 							sWert = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Beobachter", "tblBeobachter", "LTRIM(RTRIM(UPPER(Beobachter))) LIKE UPPER('" & sTypBeringung.Replace("'", "''") & "') AND (Flag_Deleted IS NULL OR Flag_Deleted=0) AND ID_Personentyp=1", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString
@@ -360,7 +360,7 @@ Public Class clsImport_Excel_BatBase
 				sTypBeringung = NZ(oRow("Ort"), "").ToString.Trim
 				If _HashTableData.ContainsKey("Ort:" & sTypBeringung) = False Then
 					Select Case _App.Database.DBMS
-						Case Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+						Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
 							' Only places linked to ID_Ortstyp=22 with Flag_Deleted=0 can
 							' match. Unlike the observer lookup, a NULL Flag_Deleted does not
 							' match here.
@@ -384,7 +384,7 @@ Public Class clsImport_Excel_BatBase
 					' Both hits can log the same message twice for one row.
 					If sGUID_FundEreignis.Trim <> "" Then
 						Select Case _App.Database.DBMS
-							Case Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+							Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
 								If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblDaten", "UPPER(Ringnummer)=UPPER('" & sGUID_FundEreignis.Replace("'", "''") & "') AND ID_AddIn=13 AND ID_Fundtyp=" & BaseClasses.clsEnums.eFundTyp.Beringung, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True) > 0 Then
 									_ImportErrors.Add(New clsLogItem(r + 2, "Ringnummer", sGUID_FundEreignis, "Beringung bereits vorhanden, wird nicht importiert (Ringnummer: " & sGUID_FundEreignis & ", Zeile: " & r + 2 & ")", 0, True))
 									bIsInvalidRow = True
@@ -467,9 +467,9 @@ Public Class clsImport_Excel_BatBase
 					' tokens marks the row invalid.
 					Select Case sTypBeringung.Trim.ToLower
 						Case "m", "männlich", "maennlich", "maskulin", "mas"
-							oBeobachtung.Zusatz.Geschlecht = BaseClasses.clsEnums.eGeschlecht.M
+							oBeobachtung.Zusatz.Geschlecht = BaseClasses.clsEnums.eGeschlecht.Maennlich
 						Case "w", "weiblich", "femenin", "f", "fem"
-							oBeobachtung.Zusatz.Geschlecht = BaseClasses.clsEnums.eGeschlecht.W
+							oBeobachtung.Zusatz.Geschlecht = BaseClasses.clsEnums.eGeschlecht.Weiblich
 						Case ""
 						Case Else
 							_ImportErrors.Add(New clsLogItem(r + 2, "Geschlecht", NZ(oRow("Geschlecht"), "").ToString.Trim, "Geschlecht konnte nicht ermittelt werden.", 0, True))
@@ -487,7 +487,7 @@ Public Class clsImport_Excel_BatBase
 							If IsNumber(sTypBeringung) Then
 								_HashTableData.Add("Alter:" & sTypBeringung, CInt(sTypBeringung))
 							Else
-								lAlter = _App.NetObjects.MemoryData.GetID(clsMemoryData.eMemoryDataType.tblBeringung_Alter, sTypBeringung)
+								lAlter = _App.NetObjects.MemoryData.GetID(clsMemoryData.eMemoryDataType.Alter, sTypBeringung)
 								_HashTableData.Add("Alter:" & sTypBeringung, lAlter)
 							End If
 						End If
@@ -536,7 +536,7 @@ Public Class clsImport_Excel_BatBase
 							If IsNumber(sTypBeringung) Then
 								_HashTableData.Add("Zustand:" & sTypBeringung, CInt(sTypBeringung))
 							Else
-								lZustand = _App.NetObjects.MemoryData.GetID(clsMemoryData.eMemoryDataType.tblVerhalten, sTypBeringung)
+								lZustand = _App.NetObjects.MemoryData.GetID(clsMemoryData.eMemoryDataType.Verhalten, sTypBeringung)
 								_HashTableData.Add("Zustand:" & sTypBeringung, lZustand)
 							End If
 						End If
@@ -559,7 +559,7 @@ Public Class clsImport_Excel_BatBase
 							If IsNumber(sTypBeringung) Then
 								_HashTableData.Add("Habitat:" & sTypBeringung, CInt(sTypBeringung))
 							Else
-								lHabitat = _App.NetObjects.MemoryData.GetID(clsMemoryData.eMemoryDataType.tblHabitat, sTypBeringung)
+								lHabitat = _App.NetObjects.MemoryData.GetID(clsMemoryData.eMemoryDataType.Habitat, sTypBeringung)
 								_HashTableData.Add("Habitat:" & sTypBeringung, lHabitat)
 							End If
 						End If
@@ -583,7 +583,7 @@ Public Class clsImport_Excel_BatBase
 								_HashTableData.Add("Biotop:" & sTypBeringung, CInt(sTypBeringung))
 							Else
 								Select Case _App.Database.DBMS
-									Case Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+									Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
 										lBiotop = CInt(NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "RTRIM(LTRIM(UPPER(ItemValue))) LIKE UPPER('" & sTypBeringung.Trim.Replace("'", "''") & "') AND ID_UF=51", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0))
 									Case Else
 										lBiotop = CInt(NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "RTRIM(LTRIM(ItemValue)) LIKE '" & sTypBeringung.Trim.Replace("'", "''") & "' AND ID_UF=51", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0))
@@ -610,7 +610,7 @@ Public Class clsImport_Excel_BatBase
 							If IsNumber(sTypBeringung) Then
 								_HashTableData.Add("Quartiertyp:" & sTypBeringung, CInt(sTypBeringung))
 							Else
-								lQuartiertyp = _App.NetObjects.MemoryData.GetID(clsMemoryData.eMemoryDataType.tblQuartierTyp, sTypBeringung)
+								lQuartiertyp = _App.NetObjects.MemoryData.GetID(clsMemoryData.eMemoryDataType.Quartiertyp, sTypBeringung)
 								_HashTableData.Add("Quartiertyp:" & sTypBeringung, lQuartiertyp)
 							End If
 						End If
@@ -634,7 +634,7 @@ Public Class clsImport_Excel_BatBase
 								_HashTableData.Add("Reproduktion:" & sTypBeringung, CInt(sTypBeringung))
 							Else
 								Select Case _App.Database.DBMS
-									Case Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+									Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
 										' A value matches either the full Reproduktion text or
 										' its Kuerzel, limited to rows with Modul_13=1.
 										lReproduktion = CInt(NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Reproduktion", "tblReproduktion", "(LTRIM(RTRIM(UPPER(Reproduktion))) LIKE UPPER('" & sTypBeringung.Trim.Replace("'", "''") & "') OR LTRIM(RTRIM(UPPER(Kuerzel))) LIKE UPPER('" & sTypBeringung.Trim.Replace("'", "''") & "')) AND Modul_13=1", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0))
@@ -664,7 +664,7 @@ Public Class clsImport_Excel_BatBase
 								_HashTableData.Add("Verletzung:" & sTypBeringung, CInt(sTypBeringung))
 							Else
 								Select Case _App.Database.DBMS
-									Case Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+									Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
 										lVerletzung = CInt(NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "UPPER(ItemValue) LIKE RTRIM(LTRIM(UPPER('" & sTypBeringung.Trim.Replace("'", "''") & "'))) AND ID_UF=46", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0))
 									Case Else
 										lVerletzung = CInt(NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "RTRIM(LTRIM(ItemValue)) LIKE '" & sTypBeringung.Trim.Replace("'", "''") & "' AND ID_UF=46", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0))
@@ -692,7 +692,7 @@ Public Class clsImport_Excel_BatBase
 								_HashTableData.Add("Koerperseite:" & sTypBeringung, CInt(sTypBeringung))
 							Else
 								Select Case _App.Database.DBMS
-									Case Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+									Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
 										lKoerperseite = CInt(NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "RTRIM(LTRIM(UPPER(ItemValue))) LIKE UPPER('" & sTypBeringung.Trim.Replace("'", "''") & "') AND ID_UF=45", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0))
 									Case Else
 										lKoerperseite = CInt(NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "RTRIM(LTRIM(ItemValue)) LIKE '" & sTypBeringung.Trim.Replace("'", "''") & "' AND ID_UF=45", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0))
@@ -720,7 +720,7 @@ Public Class clsImport_Excel_BatBase
 								_HashTableData.Add("AktuellerZustand:" & sTypBeringung, CInt(sTypBeringung))
 							Else
 								Select Case _App.Database.DBMS
-									Case Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+									Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
 										lID_Zustand = CInt(NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "RTRIM(LTRIM(UPPER(ItemValue))) LIKE UPPER('" & sTypBeringung.Trim.Replace("'", "''") & "') AND ID_UF=47", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0))
 									Case Else
 										lID_Zustand = CInt(NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "RTRIM(LTRIM(ItemValue)) LIKE '" & sTypBeringung.Trim.Replace("'", "''") & "' AND ID_UF=47", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0))

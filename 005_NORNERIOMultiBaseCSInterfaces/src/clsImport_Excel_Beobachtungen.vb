@@ -483,7 +483,7 @@ Public Class clsImport_Excel_Beobachtungen
                ' The category comes from the cached species list when its text is numeric,
                ' otherwise from tblArten. A missing row yields 0.
                If (ID_Art_Typ > 0) Then
-                  Temp = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Artliste, ID_Art_Typ, BaseClasses.clsEnums.eSprache.de)
+                  Temp = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Artliste, ID_Art_Typ, BaseClasses.clsEnums.eSprache.German)
                   ID_Kategorie = eKategorie.Unbekannt
                   If (Standard.BaseClasses.clsGlobalFunctions.IsNumber(Temp.Trim) = True) Then
                      ID_Kategorie = CType(CInt(Temp.Trim), eKategorie)
@@ -538,7 +538,7 @@ Public Class clsImport_Excel_Beobachtungen
                .ID_Einheit = Me.GetIDValue(clsMemoryData.eMemoryDataType.Einheit, oRow, lID_Art)
                .ID_Nachweissicherheit = Me.GetIDValue(clsMemoryData.eMemoryDataType.Nachweissicherheit, oRow, lID_Art)
                .ID_Nachweissicherheit_Erst = Me.GetIDValue(clsMemoryData.eMemoryDataType.Nachweissicherheit, oRow, lID_Art, "Nachweissicherheit_Erstbewertung", "ID_Nachweissicherheit_Erst")
-               .ID_GenauigkeitDatum = Me.GetIDValue(clsMemoryData.eMemoryDataType.Genauigkeit_Datum, oRow, lID_Art)
+               .ID_GenauigkeitDatum = Me.GetIDValue(clsMemoryData.eMemoryDataType.GenauigkeitDatum, oRow, lID_Art)
                .ID_Besatz = Me.GetIDValue(clsMemoryData.eMemoryDataType.Besatz, oRow, lID_Art)
                .ID_Revierstatus = Me.GetIDValue(clsMemoryData.eMemoryDataType.Revierstatus, oRow, lID_Art)
 
@@ -614,7 +614,7 @@ Public Class clsImport_Excel_Beobachtungen
                End If
 
                'Genaugkeit_Anzahl
-               ID_Art = Me.GetIDValue(clsMemoryData.eMemoryDataType.Genauigkeit_Anzahl, oRow, lID_Art)
+               ID_Art = Me.GetIDValue(clsMemoryData.eMemoryDataType.GenauigkeitAnzahl, oRow, lID_Art)
                If (ID_Art > 0) Then .GenauigkeitAnzahl = CType(ID_Art, BaseClasses.clsEnums.eGenauigkeit_Anzahl)
 
                If (Standard.Components.clsGlobalFunctions.ColumnContains(_Dataset.Tables(0), "Anzahl_maennlich") = True) Then
@@ -973,10 +973,10 @@ Public Class clsImport_Excel_Beobachtungen
          Case clsMemoryData.eMemoryDataType.Nachweissicherheit
             sValue = "Nachweissicherheit"
             sID = "ID_Nachweissicherheit"
-         Case clsMemoryData.eMemoryDataType.Genauigkeit_Anzahl
+         Case clsMemoryData.eMemoryDataType.GenauigkeitAnzahl
             sValue = "GenauigkeitAnzahl"
             sID = "ID_GenauigkeitAnzahl"
-         Case clsMemoryData.eMemoryDataType.Genauigkeit_Datum
+         Case clsMemoryData.eMemoryDataType.GenauigkeitDatum
             sValue = "GenauigkeitDatum"
             sID = "ID_GenauigkeitDatum"
          Case clsMemoryData.eMemoryDataType.Besatz
@@ -1001,7 +1001,7 @@ Public Class clsImport_Excel_Beobachtungen
             Temp = Standard.Components.clsGlobalFunctions.NZ(oRow.Item(sID), "").ToString.Trim
             If (Temp.Trim() <> "") Then
                If (Standard.BaseClasses.clsGlobalFunctions.IsNumber(Temp.Replace(",", ".")) = True) Then
-                  sTemp = Application.NetObjects.MemoryData.GetValue(Type, CInt(Temp.Trim.Replace(",", ".")), BaseClasses.clsEnums.eSprache.de)
+                  sTemp = Application.NetObjects.MemoryData.GetValue(Type, CInt(Temp.Trim.Replace(",", ".")), BaseClasses.clsEnums.eSprache.German)
                   If (sTemp.Trim() <> "") Then
                      Return CInt(Temp.Trim.Replace(",", "."))
                   End If
@@ -1016,7 +1016,7 @@ Public Class clsImport_Excel_Beobachtungen
             Temp = Standard.Components.clsGlobalFunctions.NZ(oRow.Item(sValue), "").ToString.Trim
             If (Temp.Trim <> "") Then
                If (Standard.BaseClasses.clsGlobalFunctions.IsNumber(Temp.Replace(",", ".")) = True) Then
-                  sTemp = Application.NetObjects.MemoryData.GetValue(Type, CInt(Temp.Trim.Replace(",", ".")), BaseClasses.clsEnums.eSprache.de)
+                  sTemp = Application.NetObjects.MemoryData.GetValue(Type, CInt(Temp.Trim.Replace(",", ".")), BaseClasses.clsEnums.eSprache.German)
                   If (sTemp.Trim() <> "") Then
                      Return CInt(Temp.Trim.Replace(",", "."))
                   End If
@@ -1048,7 +1048,7 @@ Public Class clsImport_Excel_Beobachtungen
          Temp = Standard.Components.clsGlobalFunctions.NZ(oRow.Item("GUID_Sammlung"), "").ToString.Trim
          If (Temp.Trim <> "") Then
             If (Standard.Components.clsGlobalFunctions.IsGUID(Temp) = True) Then
-               sTemp = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Sammlung, Temp.Trim, BaseClasses.clsEnums.eSprache.de)
+               sTemp = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Sammlung, Temp.Trim, BaseClasses.clsEnums.eSprache.German)
                If (sTemp.Trim() <> "") Then Return Standard.Components.clsGlobalFunctions.FormatGUID_Std(Temp.Trim)
             End If
          End If
@@ -1057,7 +1057,7 @@ Public Class clsImport_Excel_Beobachtungen
          Temp = Standard.Components.clsGlobalFunctions.NZ(oRow.Item("Sammlung"), "").ToString.Trim
          If (Temp.Trim <> "") Then
             If (Standard.Components.clsGlobalFunctions.IsGUID(Temp) = True) Then
-               sTemp = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Sammlung, Temp.Trim, BaseClasses.clsEnums.eSprache.de)
+               sTemp = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Sammlung, Temp.Trim, BaseClasses.clsEnums.eSprache.German)
                If (sTemp.Trim() <> "") Then Return Standard.Components.clsGlobalFunctions.FormatGUID_Std(Temp.Trim)
             Else
                sTemp = Application.NetObjects.MemoryData.GetGUID(clsMemoryData.eMemoryDataType.Sammlung, Temp.Trim)
@@ -1084,7 +1084,7 @@ Public Class clsImport_Excel_Beobachtungen
          Temp = Standard.Components.clsGlobalFunctions.NZ(oRow.Item("GUID_Herkunft"), "").ToString.Trim
          If (Temp.Trim <> "") Then
             If (Standard.Components.clsGlobalFunctions.IsGUID(Temp) = True) Then
-               sTemp = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.herkunft, Temp.Trim, BaseClasses.clsEnums.eSprache.de)
+               sTemp = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.herkunft, Temp.Trim, BaseClasses.clsEnums.eSprache.German)
                If (sTemp.Trim() <> "") Then Return Standard.Components.clsGlobalFunctions.FormatGUID_Std(Temp.Trim)
             End If
          End If
@@ -1093,7 +1093,7 @@ Public Class clsImport_Excel_Beobachtungen
          Temp = Standard.Components.clsGlobalFunctions.NZ(oRow.Item("Herkunft"), "").ToString.Trim
          If (Temp.Trim <> "") Then
             If (Standard.Components.clsGlobalFunctions.IsGUID(Temp) = True) Then
-               sTemp = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.herkunft, Temp.Trim, BaseClasses.clsEnums.eSprache.de)
+               sTemp = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.herkunft, Temp.Trim, BaseClasses.clsEnums.eSprache.German)
                If (sTemp.Trim() <> "") Then Return Standard.Components.clsGlobalFunctions.FormatGUID_Std(Temp.Trim)
             Else
                sTemp = Application.NetObjects.MemoryData.GetGUID(clsMemoryData.eMemoryDataType.herkunft, Temp.Trim)
@@ -1128,7 +1128,7 @@ Public Class clsImport_Excel_Beobachtungen
          Temp = Standard.Components.clsGlobalFunctions.NZ(oRow.Item(sIDName), "").ToString.Trim
          If (Temp.Trim <> "") Then
             If (Standard.Components.clsGlobalFunctions.IsGUID(Temp) = True) Then
-               sTemp = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Beobachter, Temp.Trim, BaseClasses.clsEnums.eSprache.de)
+               sTemp = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Beobachter, Temp.Trim, BaseClasses.clsEnums.eSprache.German)
                If (sTemp.Trim() <> "") Then Return Standard.Components.clsGlobalFunctions.FormatGUID_Std(Temp.Trim)
             End If
          End If
@@ -1137,7 +1137,7 @@ Public Class clsImport_Excel_Beobachtungen
          Temp = Standard.Components.clsGlobalFunctions.NZ(oRow.Item(sFieldName), "").ToString.Trim
          If (Temp.Trim <> "") Then
             If (Standard.Components.clsGlobalFunctions.IsGUID(Temp) = True) Then
-               sTemp = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Beobachter, Temp.Trim, BaseClasses.clsEnums.eSprache.de)
+               sTemp = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Beobachter, Temp.Trim, BaseClasses.clsEnums.eSprache.German)
                If (sTemp.Trim() <> "") Then Return Standard.Components.clsGlobalFunctions.FormatGUID_Std(Temp.Trim)
             Else
                sTemp = Application.NetObjects.MemoryData.GetGUID(clsMemoryData.eMemoryDataType.Beobachter, Temp.Trim)
@@ -1201,7 +1201,7 @@ Public Class clsImport_Excel_Beobachtungen
          'Prüfung 2: Ex. die wissenschaftliche Artangabe?
          If (_Mapping_Arten_Founded.ContainsKey(sTemp.Trim) = False) Then
             Select Case Application.Database.DBMS
-               Case Standard.BaseClasses.Enums.eDBMS.SQL_Server, Standard.BaseClasses.Enums.eDBMS.PostgreSQL
+               Case Standard.BaseClasses.Enums.eDBMS.eSQLServer, Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                   ' Only single quotes are escaped. % and _ in the cell keep their LIKE meaning.
                   ' Upper-casing both sides makes the match case-insensitive on SQL Server and
                   ' PostgreSQL. Other engines use their default comparison.
@@ -1216,7 +1216,7 @@ Public Class clsImport_Excel_Beobachtungen
          'Prüfung 3: Ex. die Deutsche Artangabe?
          If (_Mapping_Arten_Founded.ContainsKey(sTemp.Trim) = False) Then
             Select Case Application.Database.DBMS
-               Case Standard.BaseClasses.Enums.eDBMS.SQL_Server, Standard.BaseClasses.Enums.eDBMS.PostgreSQL
+               Case Standard.BaseClasses.Enums.eDBMS.eSQLServer, Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                   ID_Art = CInt(Standard.Components.clsGlobalFunctions.NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_Art", "tblArten", "LTRIM(RTRIM(UPPER(Art_Deutsch))) LIKE UPPER('" + sTemp.Trim.Replace("'", "''") + "')", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), 0))
                Case Else
                   ID_Art = CInt(Standard.Components.clsGlobalFunctions.NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "ID_Art", "tblArten", "LTRIM(RTRIM(Art_Deutsch)) LIKE '" + sTemp.Trim.Replace("'", "''") + "'", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), 0))
@@ -1299,7 +1299,7 @@ Public Class clsImport_Excel_Beobachtungen
                   If (Fundort.Trim <> "") Then
                      If (_Mapping_Orte_Founded.ContainsKey(Fundort.Trim.ToLower) = False) Then
                         Select Case Application.Database.DBMS
-                           Case Standard.BaseClasses.Enums.eDBMS.SQL_Server, Standard.BaseClasses.Enums.eDBMS.PostgreSQL
+                           Case Standard.BaseClasses.Enums.eDBMS.eSQLServer, Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                               sGUID_Ort = Standard.Components.clsGlobalFunctions.NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Ort", "tblGeometrie", "Flag_Deleted=0 AND LTRIM(RTRIM(UPPER(Ortsbezeichnung))) LIKE UPPER('" + Fundort.Trim.Replace("'", "''") + "')", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "").ToString
                            Case Else
                               sGUID_Ort = Standard.Components.clsGlobalFunctions.NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Ort", "tblGeometrie", "Flag_Deleted=0 AND LTRIM(RTRIM(Ortsbezeichnung)) LIKE '" + Fundort.Trim.Replace("'", "''") + "'", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "").ToString
@@ -1316,7 +1316,7 @@ Public Class clsImport_Excel_Beobachtungen
                   If (Fundort.Trim <> "") Then
                      If (_Mapping_Orte_Founded.ContainsKey(Fundort.Trim.ToLower) = False) Then
                         Select Case Application.Database.DBMS
-                           Case Standard.BaseClasses.Enums.eDBMS.SQL_Server, Standard.BaseClasses.Enums.eDBMS.PostgreSQL
+                           Case Standard.BaseClasses.Enums.eDBMS.eSQLServer, Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                               sGUID_Ort = Standard.Components.clsGlobalFunctions.NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Ort", "tblGeometrie", "Flag_Deleted=0 AND LTRIM(RTRIM(UPPER(Ortsbezeichnung))) LIKE UPPER('" + Fundort.Trim.Replace("'", "''") + "')", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "").ToString
                            Case Else
                               sGUID_Ort = Standard.Components.clsGlobalFunctions.NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Ort", "tblGeometrie", "Flag_Deleted=0 AND LTRIM(RTRIM(Ortsbezeichnung)) LIKE '" + Fundort.Trim.Replace("'", "''") + "'", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "").ToString

@@ -366,7 +366,7 @@ Public Class clsImport_Excel_Orte
 							HasError = True
 						End If
 					Else
-						If _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Toleranz, ToleranzID, BaseClasses.clsEnums.eSprache.de) = "" Then
+						If _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Toleranz, ToleranzID, BaseClasses.clsEnums.eSprache.German) = "" Then
 							_ImportErrors.Add(New clsLogItem(i + 2, "ID_Toleranz", CType(clsGlobalFunctions.NZ(oRow("ID_Toleranz"), 0), String), "Die angegebene ID_Toleranz ist ungültig.", 0, True))
 							HasError = True
 						End If
@@ -421,7 +421,7 @@ Public Class clsImport_Excel_Orte
 							HasError = True
 						End If
 					Else
-						If _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Toleranz, ToleranzID, BaseClasses.clsEnums.eSprache.de) = "" Then
+						If _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Toleranz, ToleranzID, BaseClasses.clsEnums.eSprache.German) = "" Then
 							_ImportErrors.Add(New clsLogItem(i + 2, "ID_Toleranz", CType(clsGlobalFunctions.NZ(oRow("ID_Toleranz"), 0), String), "Die angegebene ID_Toleranz ist ungültig.", 0, True))
 							HasError = True
 						End If
@@ -538,7 +538,7 @@ Public Class clsImport_Excel_Orte
 						If OrtsTypID.Trim = "" Then
 							' Leere Einträge werden übersprungen
 						ElseIf IsNumber(OrtsTypID.Trim) Then
-							If _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.OrtsTyp, CStr(CInt(OrtsTypID.Trim)), BaseClasses.clsEnums.eSprache.de) = "" Then
+							If _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.OrtsTyp, CStr(CInt(OrtsTypID.Trim)), BaseClasses.clsEnums.eSprache.German) = "" Then
 								_ImportErrors.Add(New clsLogItem(i + 2, "ID_Ortstyp", OrtsTypID.Trim, "Die angegebene ID_Ortstyp ist ungültig.", 0, True))
 							Else
 								' Duplicate types are added only once. Invalid types are logged
@@ -584,7 +584,7 @@ Public Class clsImport_Excel_Orte
 					tmpValue = CType(clsGlobalFunctions.NZ(oRow("Kastentyp"), ""), String)
 					If tmpValue.Trim <> "" Then
 						If IsNumber(tmpValue) Then
-							If _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Kastentyp, tmpValue, BaseClasses.clsEnums.eSprache.de).Trim <> "" Then
+							If _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Kastentyp, tmpValue, BaseClasses.clsEnums.eSprache.German).Trim <> "" Then
 								oOrt.ID_Kastentyp = CInt(tmpValue)
 							Else
 								_ImportErrors.Add(New clsLogItem(i + 2, "Kastentyp", tmpValue, "Kein interpretierbarer Wert vorhanden.", 0, True))
@@ -603,7 +603,7 @@ Public Class clsImport_Excel_Orte
 					tmpValue = CType(clsGlobalFunctions.NZ(oRow("Landschaftstyp"), ""), String)
 					If tmpValue.Trim <> "" Then
 						If IsNumber(tmpValue) Then
-							If _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Landschaftstyp, tmpValue, BaseClasses.clsEnums.eSprache.de).Trim <> "" Then
+							If _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Landschaftstyp, tmpValue, BaseClasses.clsEnums.eSprache.German).Trim <> "" Then
 								oOrt.ID_Landschaftstyp = CInt(tmpValue)
 							Else
 								_ImportErrors.Add(New clsLogItem(i + 2, "Landschaftstyp", tmpValue, "Kein interpretierbarer Wert vorhanden.", 0, True))
@@ -622,7 +622,7 @@ Public Class clsImport_Excel_Orte
 					tmpValue = CType(clsGlobalFunctions.NZ(oRow("Gewaessertyp"), ""), String)
 					If tmpValue.Trim <> "" Then
 						If IsNumber(tmpValue) Then
-							If _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Gewaessertyp, tmpValue, BaseClasses.clsEnums.eSprache.de).Trim <> "" Then
+							If _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Gewaessertyp, tmpValue, BaseClasses.clsEnums.eSprache.German).Trim <> "" Then
 								oOrt.ID_Gewaessertyp = CInt(tmpValue)
 							Else
 								_ImportErrors.Add(New clsLogItem(i + 2, "Gewaessertyp", tmpValue, "Kein interpretierbarer Wert vorhanden.", 0, True))
@@ -687,7 +687,7 @@ Public Class clsImport_Excel_Orte
 			Nick = clsGlobalFunctions.NZ(oRow(FieldName), "").ToString.Trim
 			If Nick.Trim <> "" Then
 				If clsGlobalFunctions.IsGUID(Nick) Then
-					GUID = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Beobachter, Nick.Trim, BaseClasses.clsEnums.eSprache.de)
+					GUID = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Beobachter, Nick.Trim, BaseClasses.clsEnums.eSprache.German)
 					If GUID.Trim <> "" Then
 						Return clsGlobalFunctions.FormatGUID_Std(Nick.Trim)
 					End If
@@ -739,7 +739,7 @@ Public Class clsImport_Excel_Orte
 			oDetailField = New clsOrtsDetailField(_App, sDetail)
 			If oDetailField.ID_Zusatzinfo > 0 Then
 				_DetailFields.Add(oDetailField)
-				If oDetailField.ID_Datentyp = BaseClasses.clsEnums.eDataTypeGebieteDetails.Dropbox Then
+				If oDetailField.ID_Datentyp = BaseClasses.clsEnums.eDataTypeGebieteDetails.eAuswahlliste Then
 					Dim dsDropBox As DataSet = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT ID_Referenz AS ID_Referenz,Wert AS Wert FROM tblGeometrieReferenzen WHERE ID_Zusatzinfo=" & CStr(oDetailField.ID_Zusatzinfo), _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 					For Each oRowDropbox As DataRow In dsDropBox.Tables(0).Rows
 						' Keys take the form "ID_Zusatzinfo:lower-cased Wert", for example
@@ -782,7 +782,7 @@ Public Class clsImport_Excel_Orte
 					oOrtsDetail = New clsOrtsDetail(_App, oOrt.GUID_Ort, oDetailField.ID_Zusatzinfo)
 					oOrtsDetail.Wert = sValue
 					oOrtsDetail.Store(True)
-				Case BaseClasses.clsEnums.eDataTypeGebieteDetails.Zahl
+				Case BaseClasses.clsEnums.eDataTypeGebieteDetails.eInteger
 					If Not IsNumber(sValue.Trim) Then
 						_ImportErrors.Add(New clsLogItem(RowNum, "Detail: " & CStr(oDetailField.Kriterium), CType(sValue.Trim, String), "Kein numerischer Wert vorhanden.", 0, True))
 					Else
@@ -791,7 +791,7 @@ Public Class clsImport_Excel_Orte
 						oOrtsDetail.Wert = CStr(CInt(sValue.Trim))
 						oOrtsDetail.Store(True)
 					End If
-				Case BaseClasses.clsEnums.eDataTypeGebieteDetails.JaNein
+				Case BaseClasses.clsEnums.eDataTypeGebieteDetails.eBoolean
 
 					' Words are normalized to "1" or "0", and then only "1" and "0" are accepted.
 					' Unlike Schutzwuerdigkeit, "-1" is rejected here.
@@ -815,7 +815,7 @@ Public Class clsImport_Excel_Orte
 						Case Else
 							_ImportErrors.Add(New clsLogItem(RowNum, "Detail: " & CStr(oDetailField.Kriterium), sValue, "Kein ja/nein Wert vorhanden.", 0, True))
 					End Select
-				Case BaseClasses.clsEnums.eDataTypeGebieteDetails.Datum
+				Case BaseClasses.clsEnums.eDataTypeGebieteDetails.eDatum
 					If IsDate(sValue.Trim) Then
 						oOrtsDetail = New clsOrtsDetail(_App, oOrt.GUID_Ort, oDetailField.ID_Zusatzinfo)
 						' Dates are parsed in the current culture and stored as dd.MM.yyyy.
@@ -824,7 +824,7 @@ Public Class clsImport_Excel_Orte
 					Else
 						_ImportErrors.Add(New clsLogItem(RowNum, "Detail: " & CStr(oDetailField.Kriterium), sValue, "Keine Datumsangabe vorhanden.", 0, True))
 					End If
-				Case BaseClasses.clsEnums.eDataTypeGebieteDetails.Dropbox
+				Case BaseClasses.clsEnums.eDataTypeGebieteDetails.eAuswahlliste
 					' A numeric value must be a known ID_Referenz of this field. Text is matched
 					' ignoring case. Values that match neither are dropped without a log entry.
 					If IsNumber(sValue) Then

@@ -1139,7 +1139,7 @@ Public Class clsImport_FFH_Monitoring
                 Select Case _App.Database.DBMS
                     ' The Oracle branch compares upper-cased GUIDs on both sides. The other
                     ' branch compares the formatted GUID directly.
-                    Case Enums.eDBMS.Oracle
+                    Case Enums.eDBMS.eOracle
                         ' Abfrage erstellen
                         RS = Application.Database.GetDataset("SELECT GUID_Bewertung AS GUID_Bewertung, tblFFHBewertung.ID_KBS AS ID_KBS " + _
                                                              "FROM tblFFHBewertung INNER JOIN tblFFHKBS ON tblFFHBewertung.ID_KBS = tblFFHKBS.ID_KBS " + _
@@ -1512,7 +1512,7 @@ Public Class clsImport_FFH_Monitoring
                     ' year match the file exactly. Guids is never empty here because the four
                     ' summary GUIDs are always appended, so the IN list always has at least
                     ' one entry.
-                    Case Enums.eDBMS.Oracle
+                    Case Enums.eDBMS.eOracle
                         ' Abfrage erstellen
                         sSQL.Clear()
                         sSQL.Append("SELECT GUID_Bewertung AS GUID_Bewertung FROM tblFFHBewertung INNER JOIN tblFFHKBS ON tblFFHBewertung.ID_KBS = tblFFHKBS.ID_KBS ")
@@ -1669,12 +1669,12 @@ Public Class clsImport_FFH_Monitoring
                 ' Oracle stores an empty string as NULL, so the filter compares with a single
                 ' space there. The other branches use the null function of their DBMS to drop
                 ' species without a BfN code.
-                Case Enums.eDBMS.Oracle
+                Case Enums.eDBMS.eOracle
                     _DataTable_Arten = _App.Database.GetDataset("SELECT ID_Art AS ID_Art, " & _
                                                                                 "UPPER(BfN_Code) AS BfN_Code " & _
                                                                                 "FROM tblArten " & _
                                                                                 "WHERE NVL(BfN_Code,' ') <> ' '").Tables(0)
-                Case Enums.eDBMS.PostgreSQL
+                Case Enums.eDBMS.ePostGreSQL
                     _DataTable_Arten = _App.Database.GetDataset("SELECT ID_Art AS ID_Art, " & _
                                                                                 "UPPER(BfN_Code) AS BfN_Code " & _
                                                                                 "FROM tblArten " & _
@@ -1798,7 +1798,7 @@ Public Class clsImport_FFH_Monitoring
                     ' Unlike the species import, the existing LRT ratings are loaded without
                     ' an ID_Mapping filter. The lookup by ID_KBSLRT below picks the one that
                     ' matters.
-                    Case Enums.eDBMS.Oracle
+                    Case Enums.eDBMS.eOracle
                         ' Abfrage erstellen
                         RS = Application.Database.GetDataset("SELECT * " + _
                                                              "FROM tblFFHLRTBewertung " + _
@@ -2230,7 +2230,7 @@ Public Class clsImport_FFH_Monitoring
                     ' Same cleanup for LRT ratings, limited to mapped entries of this site,
                     ' year and LRT. There is no project filter here. Guids always holds the
                     ' four summary GUIDs, so the IN list is never empty.
-                    Case Enums.eDBMS.Oracle
+                    Case Enums.eDBMS.eOracle
                         ' Abfrage erstellen
                         sSQL.Clear()
                         sSQL.Append("SELECT GUID_Bewertung AS GUID_Bewertung FROM tblFFHLRTBewertung INNER JOIN tblFFHKBSLRT ON tblFFHLRTBewertung.ID_KBSLRT = tblFFHKBSLRT.ID_KBSLRT ")

@@ -31,7 +31,7 @@ Partial Public Class clsImport_FFH_Monitoring_MDB
         ' against '-' instead.
         Select Case Application.Database.DBMS
 
-            Case eDBMS.MSSQL
+            Case eDBMS.eSQLServer
 
                 dtGeoArten = _App.Database.GetDataset("SELECT GUID_Ort AS GUID_Ort, ID_Art_FFH_BFN AS ID_Art_FFH_BFN, ID_Ort_FFH_BFN AS ID_Ort_FFH_BFN FROM tblGeometrie WHERE ISNULL(ID_Ort_FFH_BFN,'') <> '' AND Flag_Deleted=0 AND GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=12)").Tables(0)
                 dtMappingArten = _App.Database.GetDataset("SELECT ID_Art AS ID_Art, BfN_Code AS BfN_Code FROM tblArten WHERE ISNULL(BfN_Code,'') <> ''").Tables(0)
@@ -41,7 +41,7 @@ Partial Public Class clsImport_FFH_Monitoring_MDB
                 dtBewertungArtOrte = _App.Database.GetDataset("SELECT tblFFHBewertung.GUID_Bewertung AS GUID_Bewertung, tblFFHBewertung.ID_KBS AS ID_KBS, tblFFHBewertung.GUID_Ort AS GUID_Ort, tblFFHBewertung.Jahr AS Jahr, tblFFHBewertung.ID_Art AS ID_Art FROM tblFFHBewertung LEFT OUTER JOIN tblFFHKBS ON tblFFHBewertung.ID_KBS = tblFFHKBS.ID_KBS WHERE Flag_Zeitraum=0 AND ID_Projekt=1").Tables(0)
                 dtKBS = _App.Database.GetDataset("SELECT ID_KBS AS ID_KBS, ID_Mapping AS ID_Mapping, ID_DataType AS ID_DataType, JahrVon AS JahrVon, JahrBis AS JahrBis FROM tblFFHKBS WHERE ID_Projekt=1").Tables(0)
 
-            Case eDBMS.PostgreSQL
+            Case eDBMS.ePostGreSQL
 
                 dtGeoArten = _App.Database.GetDataset("SELECT GUID_Ort AS GUID_Ort, ID_Art_FFH_BFN AS ID_Art_FFH_BFN, ID_Ort_FFH_BFN AS ID_Ort_FFH_BFN FROM tblGeometrie WHERE COALESCE(ID_Ort_FFH_BFN,'') <> '' AND Flag_Deleted=0 AND GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=12)").Tables(0)
                 dtMappingArten = _App.Database.GetDataset("SELECT ID_Art AS ID_Art, BfN_Code AS BfN_Code FROM tblArten WHERE COALESCE(BfN_Code,'') <> ''").Tables(0)
@@ -49,7 +49,7 @@ Partial Public Class clsImport_FFH_Monitoring_MDB
                 dtBewertungArtOrte = _App.Database.GetDataset("SELECT tblFFHBewertung.GUID_Bewertung AS GUID_Bewertung, tblFFHBewertung.ID_KBS AS ID_KBS, tblFFHBewertung.GUID_Ort AS GUID_Ort, tblFFHBewertung.Jahr AS Jahr, tblFFHBewertung.ID_Art AS ID_Art FROM tblFFHBewertung LEFT OUTER JOIN tblFFHKBS ON tblFFHBewertung.ID_KBS = tblFFHKBS.ID_KBS WHERE Flag_Zeitraum=0 AND ID_Projekt=1").Tables(0)
                 dtKBS = _App.Database.GetDataset("SELECT ID_KBS AS ID_KBS, ID_Mapping AS ID_Mapping, ID_DataType AS ID_DataType, JahrVon AS JahrVon, JahrBis AS JahrBis FROM tblFFHKBS WHERE ID_Projekt=1").Tables(0)
 
-            Case eDBMS.Oracle
+            Case eDBMS.eOracle
 
                 dtGeoArten = _App.Database.GetDataset("SELECT GUID_Ort AS GUID_Ort, ID_Art_FFH_BFN AS ID_Art_FFH_BFN, ID_Ort_FFH_BFN AS ID_Ort_FFH_BFN FROM tblGeometrie WHERE NVL(ID_Ort_FFH_BFN,'-') <> '-' AND Flag_Deleted=0 AND GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=12)").Tables(0)
                 dtMappingArten = _App.Database.GetDataset("SELECT ID_Art AS ID_Art, BfN_Code AS BfN_Code FROM tblArten WHERE NVL(BfN_Code,'-') <> '-'").Tables(0)
@@ -96,11 +96,11 @@ Partial Public Class clsImport_FFH_Monitoring_MDB
             ' Reloaded so that the lookup by site ID and species also sees the sites just
             ' created.
             Select Case Application.Database.DBMS
-                Case eDBMS.MSSQL
+                Case eDBMS.eSQLServer
                     dtGeoArten = _App.Database.GetDataset("SELECT GUID_Ort AS GUID_Ort, ID_Art_FFH_BFN AS ID_Art_FFH_BFN, ID_Ort_FFH_BFN AS ID_Ort_FFH_BFN FROM tblGeometrie WHERE Flag_Deleted=0 AND ISNULL(ID_Ort_FFH_BFN,'') <> '' AND GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=12)").Tables(0)
-                Case eDBMS.PostgreSQL
+                Case eDBMS.ePostGreSQL
                     dtGeoArten = _App.Database.GetDataset("SELECT GUID_Ort AS GUID_Ort, ID_Art_FFH_BFN AS ID_Art_FFH_BFN, ID_Ort_FFH_BFN AS ID_Ort_FFH_BFN FROM tblGeometrie WHERE Flag_Deleted=0 AND COALESCE(ID_Ort_FFH_BFN,'') <> '' AND GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=12)").Tables(0)
-                Case eDBMS.Oracle
+                Case eDBMS.eOracle
                     dtGeoArten = _App.Database.GetDataset("SELECT GUID_Ort AS GUID_Ort, ID_Art_FFH_BFN AS ID_Art_FFH_BFN, ID_Ort_FFH_BFN AS ID_Ort_FFH_BFN FROM tblGeometrie WHERE Flag_Deleted=0 AND NVL(ID_Ort_FFH_BFN,'-') <> '-' AND GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=12)").Tables(0)
             End Select
 
@@ -117,11 +117,11 @@ Partial Public Class clsImport_FFH_Monitoring_MDB
 
             ' Reloaded so that the lookup sees the updated site data.
             Select Case Application.Database.DBMS
-                Case eDBMS.MSSQL
+                Case eDBMS.eSQLServer
                     dtGeoArten = _App.Database.GetDataset("SELECT GUID_Ort AS GUID_Ort, ID_Art_FFH_BFN AS ID_Art_FFH_BFN, ID_Ort_FFH_BFN AS ID_Ort_FFH_BFN FROM tblGeometrie WHERE Flag_Deleted=0 AND ISNULL(ID_Ort_FFH_BFN,'') <> '' AND GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=12)").Tables(0)
-                Case eDBMS.PostgreSQL
+                Case eDBMS.ePostGreSQL
                     dtGeoArten = _App.Database.GetDataset("SELECT GUID_Ort AS GUID_Ort, ID_Art_FFH_BFN AS ID_Art_FFH_BFN, ID_Ort_FFH_BFN AS ID_Ort_FFH_BFN FROM tblGeometrie WHERE Flag_Deleted=0 AND COALESCE(ID_Ort_FFH_BFN,'') <> '' AND GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=12)").Tables(0)
-                Case eDBMS.Oracle
+                Case eDBMS.eOracle
                     dtGeoArten = _App.Database.GetDataset("SELECT GUID_Ort AS GUID_Ort, ID_Art_FFH_BFN AS ID_Art_FFH_BFN, ID_Ort_FFH_BFN AS ID_Ort_FFH_BFN FROM tblGeometrie WHERE Flag_Deleted=0 AND NVL(ID_Ort_FFH_BFN,'-') <> '-' AND GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=12)").Tables(0)
             End Select
 
@@ -246,9 +246,9 @@ Partial Public Class clsImport_FFH_Monitoring_MDB
             ' other DBMS the braces are stripped before the text is used in DataTable.Select.
             Dim sFilterBew As String
             Select Case Application.Database.DBMS
-                Case eDBMS.Oracle
+                Case eDBMS.eOracle
                     sFilterBew = "ID_Art=" & lSpecID & " AND Jahr=" & lYear & " AND GUID_Ort='" & FormatGUID_Std(sGUID_Ort) & "'"
-                Case eDBMS.PostgreSQL
+                Case eDBMS.ePostGreSQL
                     sFilterBew = "ID_Art=" & lSpecID & " AND Jahr=" & lYear & " AND GUID_Ort='" & FormatGUID_Std(sGUID_Ort).Replace("{", "").Replace("}", "") & "'"
                 Case Else
                     sFilterBew = "ID_Art=" & lSpecID & " AND Jahr=" & lYear & " AND GUID_Ort='" & FormatGUID_Std(sGUID_Ort).Replace("{", "").Replace("}", "") & "'"
@@ -542,7 +542,7 @@ Partial Public Class clsImport_FFH_Monitoring_MDB
 
             If s.Length > 0 Then
                 Select Case Application.Database.DBMS
-                    Case eDBMS.Oracle
+                    Case eDBMS.eOracle
                         Application.Database.Execute("DELETE FROM tblFFHBewertung WHERE UPPER(GUID_Bewertung) IN (" & s.ToString & ")")
                     Case Else
                         Application.Database.Execute("DELETE FROM tblFFHBewertung WHERE GUID_Bewertung IN (" & s.ToString & ")")
@@ -551,11 +551,11 @@ Partial Public Class clsImport_FFH_Monitoring_MDB
 
             Select Case Application.Database.DBMS
 
-                Case eDBMS.Oracle
+                Case eDBMS.eOracle
                     Application.NetObjects.Access.OracleBulkInsert(Application.Database.OLEDBConnection, "tblFFHBewertung", _DataTable_tblFFHBewertung, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, 0, True)
-                Case eDBMS.PostgreSQL
+                Case eDBMS.ePostGreSQL
                     Application.NetObjects.Access.PostgreSQLBulkInsert(DirectCast(Application.Database.OLEDBConnection, Npgsql.NpgsqlConnection), "tblFFHBewertung", _DataTable_tblFFHBewertung, True)
-                Case eDBMS.MSSQL
+                Case eDBMS.eSQLServer
                     Application.NetObjects.Access.SQLBulkInsert(DirectCast(Application.Database.OLEDBConnection, SqlClient.SqlConnection), "tblFFHBewertung", _DataTable_tblFFHBewertung, Application.Database.CommandTimeOut, DirectCast(Application.Database.OLEDBTransaction, SqlClient.SqlTransaction), 0, True)
 
             End Select

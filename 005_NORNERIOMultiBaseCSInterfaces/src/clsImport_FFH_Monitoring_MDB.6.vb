@@ -134,7 +134,7 @@ Partial Public Class clsImport_FFH_Monitoring_MDB
         ' Oracle filters with NVL and '-' because it stores an empty string as NULL, so a
         ' comparison with '' would never be true.
         Select Case Application.Database.DBMS
-            Case eDBMS.Oracle
+            Case eDBMS.eOracle
                 tblLRT_Ort = _App.Database.GetDataset("SELECT GUID_Ort AS GUID_Ort, " _
                                                     & "ID_LRT_FFH_BFN AS ID_LRT_FFH_BFN, " _
                                                     & "ID_Ort_FFH_BFN AS ID_Ort_FFH_BFN " _
@@ -166,7 +166,7 @@ Partial Public Class clsImport_FFH_Monitoring_MDB
                                                 & "JahrVon AS JahrVon, " _
                                                 & "JahrBis AS JahrBis " _
                                                 & "FROM tblFFHKBSLRT").Tables(0)
-            Case eDBMS.PostgreSQL
+            Case eDBMS.ePostGreSQL
                 tblLRT_Ort = _App.Database.GetDataset("SELECT GUID_Ort AS GUID_Ort, " _
                                                     & "ID_LRT_FFH_BFN AS ID_LRT_FFH_BFN, " _
                                                     & "ID_Ort_FFH_BFN AS ID_Ort_FFH_BFN " _
@@ -196,7 +196,7 @@ Partial Public Class clsImport_FFH_Monitoring_MDB
                                                 & "JahrVon AS JahrVon, " _
                                                 & "JahrBis AS JahrBis " _
                                                 & "FROM tblFFHKBSLRT").Tables(0)
-            Case eDBMS.SQLServer
+            Case eDBMS.eSQLServer
                 tblLRT_Ort = _App.Database.GetDataset("SELECT GUID_Ort AS GUID_Ort, " _
                                                     & "ID_LRT_FFH_BFN AS ID_LRT_FFH_BFN, " _
                                                     & "ID_Ort_FFH_BFN AS ID_Ort_FFH_BFN " _
@@ -265,7 +265,7 @@ Partial Public Class clsImport_FFH_Monitoring_MDB
             Else
                 ' Reloaded so that the new sites' GUIDs are found in the loop below.
                 Select Case Application.Database.DBMS
-                    Case eDBMS.Oracle
+                    Case eDBMS.eOracle
                         tblLRT_Ort = _App.Database.GetDataset("SELECT GUID_Ort AS GUID_Ort, " _
                                                             & "ID_LRT_FFH_BFN AS ID_LRT_FFH_BFN, " _
                                                             & "ID_Ort_FFH_BFN AS ID_Ort_FFH_BFN " _
@@ -274,7 +274,7 @@ Partial Public Class clsImport_FFH_Monitoring_MDB
                                                             & "AND GUID_Ort IN (SELECT GUID_Ort " _
                                                             & "FROM tblGeometrieOrtstypen " _
                                                             & "WHERE ID_Ortstyp=" & 12 & ")").Tables(0)
-                    Case eDBMS.PostgreSQL
+                    Case eDBMS.ePostGreSQL
                         tblLRT_Ort = _App.Database.GetDataset("SELECT GUID_Ort AS GUID_Ort, " _
                                                             & "ID_LRT_FFH_BFN AS ID_LRT_FFH_BFN, " _
                                                             & "ID_Ort_FFH_BFN AS ID_Ort_FFH_BFN " _
@@ -283,7 +283,7 @@ Partial Public Class clsImport_FFH_Monitoring_MDB
                                                             & "AND GUID_Ort IN (SELECT GUID_Ort " _
                                                             & "FROM tblGeometrieOrtstypen " _
                                                             & "WHERE ID_Ortstyp=" & 12 & ")").Tables(0)
-                    Case eDBMS.SQLServer
+                    Case eDBMS.eSQLServer
                         tblLRT_Ort = _App.Database.GetDataset("SELECT GUID_Ort AS GUID_Ort, " _
                                                             & "ID_LRT_FFH_BFN AS ID_LRT_FFH_BFN, " _
                                                             & "ID_Ort_FFH_BFN AS ID_Ort_FFH_BFN " _
@@ -306,7 +306,7 @@ Partial Public Class clsImport_FFH_Monitoring_MDB
                 Exit Sub
             Else
                 Select Case Application.Database.DBMS
-                    Case eDBMS.Oracle
+                    Case eDBMS.eOracle
                         ' Reloaded again after the update. If both steps ran, this result
                         ' replaces the earlier one.
                         tblLRT_Ort = _App.Database.GetDataset("SELECT GUID_Ort AS GUID_Ort, " _
@@ -317,7 +317,7 @@ Partial Public Class clsImport_FFH_Monitoring_MDB
                                                             & "AND GUID_Ort IN (SELECT GUID_Ort " _
                                                             & "FROM tblGeometrieOrtstypen " _
                                                             & "WHERE ID_Ortstyp=" & 12 & ")").Tables(0)
-                    Case eDBMS.PostgreSQL
+                    Case eDBMS.ePostGreSQL
                         tblLRT_Ort = _App.Database.GetDataset("SELECT GUID_Ort AS GUID_Ort, " _
                                                             & "ID_LRT_FFH_BFN AS ID_LRT_FFH_BFN, " _
                                                             & "ID_Ort_FFH_BFN AS ID_Ort_FFH_BFN " _
@@ -326,7 +326,7 @@ Partial Public Class clsImport_FFH_Monitoring_MDB
                                                             & "AND GUID_Ort IN (SELECT GUID_Ort " _
                                                             & "FROM tblGeometrieOrtstypen " _
                                                             & "WHERE ID_Ortstyp=" & 12 & ")").Tables(0)
-                    Case eDBMS.SQLServer
+                    Case eDBMS.eSQLServer
                         tblLRT_Ort = _App.Database.GetDataset("SELECT GUID_Ort AS GUID_Ort, " _
                                                             & "ID_LRT_FFH_BFN AS ID_LRT_FFH_BFN, " _
                                                             & "ID_Ort_FFH_BFN AS ID_Ort_FFH_BFN " _
@@ -483,11 +483,11 @@ Partial Public Class clsImport_FFH_Monitoring_MDB
             If BeeintraechtigungenAktuell_ABC_Auto.Trim = "" Then BeeintraechtigungenAktuell_ABC_Auto = Beeintraechtigung_ABC
 
             Select Case Application.Database.DBMS
-                Case eDBMS.Oracle
+                Case eDBMS.eOracle
                     strWhere = "ID_LRT=" & CStr(ID_LRT_FFH) _
                                     & " AND Jahr=" & Jahr_Ort _
                                     & " AND GUID_Ort='" & CStr(FormatGUID_Std(ID_Ort_FFH)) & "'"
-                Case eDBMS.PostgreSQL
+                Case eDBMS.ePostGreSQL
                     strWhere = "ID_LRT=" & CStr(ID_LRT_FFH) _
                                     & " AND Jahr=" & Jahr_Ort _
                                     & " AND GUID_Ort='" & CStr(FormatGUID_Std(ID_Ort_FFH)).Replace("{", "").Replace("}", "") & "'"
@@ -1026,7 +1026,7 @@ Partial Public Class clsImport_FFH_Monitoring_MDB
                                 End If
 
                                 'Thüringer Artenstand geht noch nicht, deshalb STH-Artenstand nehmen
-                                If Bundesland = eBundeslaender.Thueringen Then Bundesland = eBundeslaender.Sachsen_Anhalt
+                                If Bundesland = eBundeslaender.Thüringen Then Bundesland = eBundeslaender.Sachsen_Anhalt
 
                                 ' The reassignment lasts for the rest of this source row,
                                 ' including GetFFHLRTArten calls for later parameters.
@@ -1170,7 +1170,7 @@ Partial Public Class clsImport_FFH_Monitoring_MDB
             ' because reused GUIDs would otherwise appear twice.
             If sbWhere.Length > 0 Then
                 Select Case Application.Database.DBMS
-                    Case eDBMS.Oracle
+                    Case eDBMS.eOracle
                         Application.Database.Execute("DELETE FROM tblFFHLRTBewertung WHERE UPPER(GUID_Bewertung) IN (" & sbWhere.ToString & ")")
                         Application.Database.Execute("DELETE FROM tblFFHLRTBewertungArten WHERE UPPER(GUID_Bewertung) IN (" & sbWhere.ToString & ")")
                     Case Else
@@ -1182,13 +1182,13 @@ Partial Public Class clsImport_FFH_Monitoring_MDB
             ' Assessment rows are inserted before species rows, because the species rows refer
             ' to their GUID_Bewertung. Only these three systems are written.
             Select Case Application.Database.DBMS
-                Case eDBMS.Oracle
+                Case eDBMS.eOracle
                     Application.NetObjects.Access.OracleBulkInsert(Application.Database.OLEDBConnection, "tblFFHLRTBewertung", _DataTable_tblFFHLRTBewertung, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, 0, True)
                     Application.NetObjects.Access.OracleBulkInsert(Application.Database.OLEDBConnection, "tblFFHLRTBewertungArten", _DataTable_tblFFHLRTBewertungArten, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, 0, True)
-                Case eDBMS.PostgreSQL
+                Case eDBMS.ePostGreSQL
                     Application.NetObjects.Access.PostgreSQLBulkInsert(Application.Database.OLEDBConnection, "tblFFHLRTBewertung", _DataTable_tblFFHLRTBewertung, True)
                     Application.NetObjects.Access.PostgreSQLBulkInsert(Application.Database.OLEDBConnection, "tblFFHLRTBewertungArten", _DataTable_tblFFHLRTBewertungArten, True)
-                Case eDBMS.SQLServer
+                Case eDBMS.eSQLServer
                     Application.NetObjects.Access.SQLBulkInsert(Application.Database.OLEDBConnection, "tblFFHLRTBewertung", _DataTable_tblFFHLRTBewertung, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, 0, True)
                     Application.NetObjects.Access.SQLBulkInsert(Application.Database.OLEDBConnection, "tblFFHLRTBewertungArten", _DataTable_tblFFHLRTBewertungArten, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, 0, True)
             End Select
@@ -1260,7 +1260,7 @@ Partial Public Class clsImport_FFH_Monitoring_MDB
             'END Bewertung
 
             'Datenzeile abgleichen
-            If Bundesland = eBundeslaender.Thueringen Then Bundesland = eBundeslaender.Sachsen_Anhalt
+            If Bundesland = eBundeslaender.Thüringen Then Bundesland = eBundeslaender.Sachsen_Anhalt
 
             ' Run after all writes for this row, so that the check sees the imported values.
             Application.NetObjects.Functions.CheckFFHLRTBewertungen(Application, ID_LRT_FFH, ID_Ort_FFH, Jahr_Ort, Bundesland, True)

@@ -133,7 +133,7 @@ Partial Public Class clsImport_FFH_Monitoring_MDB
             ' Only these three DBMS kinds are accepted as import targets; any other one is
             ' refused before the file is touched.
             Select Case Application.Database.DBMS
-                Case eDBMS.AccessOLEDB, eDBMS.AccessODBC, eDBMS.OracleODBC
+                Case eDBMS.eAccess, eDBMS.eAccess, eDBMS.eOracle
                 Case Else
                     ' Fehler
                     MessageBox.Show("Es ist ein Fehler aufgetreten:" + vbNewLine + vbNewLine + "Der Import in dieses DBMS wird nicht unterstützt.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)

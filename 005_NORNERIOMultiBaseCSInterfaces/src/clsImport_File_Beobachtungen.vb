@@ -1883,36 +1883,36 @@ Public Class clsImport_File_Beobachtungen
 							If Not _Mapping_Orte_Founded.ContainsKey(sTemp.Trim.ToLower) Then
 								If clsGlobalFunctions.GUID_Empty(sOrtMakro) Then
 									Select Case Application.Database.DBMS
-										Case Standard.BaseClasses.Enums.eDBMS.Access,
-											Standard.BaseClasses.Enums.eDBMS.AccessODBC
+										Case Standard.BaseClasses.Enums.eDBMS.eAccess,
+											Standard.BaseClasses.Enums.eDBMS.eAccess
 											' On Access both sides are wrapped in UPPER. The
 											' other DBMS branch compares without UPPER.
-											sOrtMakro = CStr(NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Ort", "tblGeometrie", "Flag_Deleted=0 AND LTRIM(RTRIM(UPPER(Ortsbezeichnung))) LIKE UPPER(" & FormatValue(sTemp.Trim, True, True, "", Standard.BaseClasses.Enums.eDBMS.None, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), ""))
+											sOrtMakro = CStr(NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Ort", "tblGeometrie", "Flag_Deleted=0 AND LTRIM(RTRIM(UPPER(Ortsbezeichnung))) LIKE UPPER(" & FormatValue(sTemp.Trim, True, True, "", Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), ""))
 
 										Case Else
-											sOrtMakro = CStr(NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Ort", "tblGeometrie", "Flag_Deleted=0 AND LTRIM(RTRIM(Ortsbezeichnung)) LIKE " & FormatValue(sTemp.Trim, True, True, "", Standard.BaseClasses.Enums.eDBMS.None, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), ""))
+											sOrtMakro = CStr(NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Ort", "tblGeometrie", "Flag_Deleted=0 AND LTRIM(RTRIM(Ortsbezeichnung)) LIKE " & FormatValue(sTemp.Trim, True, True, "", Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), ""))
 									End Select
 								End If
 
 								If clsGlobalFunctions.GUID_Empty(sOrtMakro) Then
 									Select Case Application.Database.DBMS
-										Case Standard.BaseClasses.Enums.eDBMS.Access,
-											Standard.BaseClasses.Enums.eDBMS.AccessODBC
-											sOrtMakro = CStr(NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Ort", "tblGeometrie", "Flag_Deleted=0 AND LTRIM(RTRIM(UPPER(Synonyme))) LIKE UPPER(" & FormatValue(sTemp.Trim, True, True, "", Standard.BaseClasses.Enums.eDBMS.None, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), ""))
+										Case Standard.BaseClasses.Enums.eDBMS.eAccess,
+											Standard.BaseClasses.Enums.eDBMS.eAccess
+											sOrtMakro = CStr(NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Ort", "tblGeometrie", "Flag_Deleted=0 AND LTRIM(RTRIM(UPPER(Synonyme))) LIKE UPPER(" & FormatValue(sTemp.Trim, True, True, "", Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), ""))
 
 										Case Else
-											sOrtMakro = CStr(NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Ort", "tblGeometrie", "Flag_Deleted=0 AND LTRIM(RTRIM(Synonyme)) LIKE " & FormatValue(sTemp.Trim, True, True, "", Standard.BaseClasses.Enums.eDBMS.None, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), ""))
+											sOrtMakro = CStr(NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Ort", "tblGeometrie", "Flag_Deleted=0 AND LTRIM(RTRIM(Synonyme)) LIKE " & FormatValue(sTemp.Trim, True, True, "", Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), ""))
 									End Select
 								End If
 
 								If clsGlobalFunctions.GUID_Empty(sOrtMakro) Then
 									Select Case Application.Database.DBMS
-										Case Standard.BaseClasses.Enums.eDBMS.Access,
-											Standard.BaseClasses.Enums.eDBMS.AccessODBC
-											sOrtMakro = CStr(NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Ort", "tblGeometrie", "Flag_Deleted=0 AND LTRIM(RTRIM(UPPER(Nummer))) LIKE UPPER(" & FormatValue(sTemp.Trim, True, True, "", Standard.BaseClasses.Enums.eDBMS.None, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), ""))
+										Case Standard.BaseClasses.Enums.eDBMS.eAccess,
+											Standard.BaseClasses.Enums.eDBMS.eAccess
+											sOrtMakro = CStr(NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Ort", "tblGeometrie", "Flag_Deleted=0 AND LTRIM(RTRIM(UPPER(Nummer))) LIKE UPPER(" & FormatValue(sTemp.Trim, True, True, "", Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), ""))
 
 										Case Else
-											sOrtMakro = CStr(NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Ort", "tblGeometrie", "Flag_Deleted=0 AND LTRIM(RTRIM(Nummer)) LIKE " & FormatValue(sTemp.Trim, True, True, "", Standard.BaseClasses.Enums.eDBMS.None, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), ""))
+											sOrtMakro = CStr(NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Ort", "tblGeometrie", "Flag_Deleted=0 AND LTRIM(RTRIM(Nummer)) LIKE " & FormatValue(sTemp.Trim, True, True, "", Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), ""))
 									End Select
 								End If
 
@@ -2146,32 +2146,32 @@ Public Class clsImport_File_Beobachtungen
 								'Nur über Ortsbezeichnung suchen, wenn nicht vorher ein Ort gefunden wurde
 								If clsGlobalFunctions.GUID_Empty(sOrtMakro) Then
 									Select Case Application.Database.DBMS
-										Case Standard.BaseClasses.Enums.eDBMS.Access,
-											Standard.BaseClasses.Enums.eDBMS.AccessODBC
-											sOrtMakro = CStr(NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Ort", "tblGeometrie", "Flag_Deleted=0 AND LTRIM(RTRIM(UPPER(Ortsbezeichnung))) LIKE UPPER(" & FormatValue(sTemp.Trim, True, True, "", Standard.BaseClasses.Enums.eDBMS.None, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), ""))
+										Case Standard.BaseClasses.Enums.eDBMS.eAccess,
+											Standard.BaseClasses.Enums.eDBMS.eAccess
+											sOrtMakro = CStr(NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Ort", "tblGeometrie", "Flag_Deleted=0 AND LTRIM(RTRIM(UPPER(Ortsbezeichnung))) LIKE UPPER(" & FormatValue(sTemp.Trim, True, True, "", Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), ""))
 										Case Else
-											sOrtMakro = CStr(NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Ort", "tblGeometrie", "Flag_Deleted=0 AND LTRIM(RTRIM(Ortsbezeichnung)) LIKE " & FormatValue(sTemp.Trim, True, True, "", Standard.BaseClasses.Enums.eDBMS.None, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), ""))
+											sOrtMakro = CStr(NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Ort", "tblGeometrie", "Flag_Deleted=0 AND LTRIM(RTRIM(Ortsbezeichnung)) LIKE " & FormatValue(sTemp.Trim, True, True, "", Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), ""))
 									End Select
 
 								End If
 
 								If clsGlobalFunctions.GUID_Empty(sOrtMakro) Then
 									Select Case Application.Database.DBMS
-										Case Standard.BaseClasses.Enums.eDBMS.Access,
-											Standard.BaseClasses.Enums.eDBMS.AccessODBC
-											sOrtMakro = CStr(NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Ort", "tblGeometrie", "Flag_Deleted=0 AND LTRIM(RTRIM(UPPER(Synonyme))) LIKE UPPER(" & FormatValue(sTemp.Trim, True, True, "", Standard.BaseClasses.Enums.eDBMS.None, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), ""))
+										Case Standard.BaseClasses.Enums.eDBMS.eAccess,
+											Standard.BaseClasses.Enums.eDBMS.eAccess
+											sOrtMakro = CStr(NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Ort", "tblGeometrie", "Flag_Deleted=0 AND LTRIM(RTRIM(UPPER(Synonyme))) LIKE UPPER(" & FormatValue(sTemp.Trim, True, True, "", Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), ""))
 										Case Else
-											sOrtMakro = CStr(NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Ort", "tblGeometrie", "Flag_Deleted=0 AND LTRIM(RTRIM(Synonyme)) LIKE " & FormatValue(sTemp.Trim, True, True, "", Standard.BaseClasses.Enums.eDBMS.None, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), ""))
+											sOrtMakro = CStr(NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Ort", "tblGeometrie", "Flag_Deleted=0 AND LTRIM(RTRIM(Synonyme)) LIKE " & FormatValue(sTemp.Trim, True, True, "", Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), ""))
 									End Select
 								End If
 
 								If clsGlobalFunctions.GUID_Empty(sOrtMakro) Then
 									Select Case Application.Database.DBMS
-										Case Standard.BaseClasses.Enums.eDBMS.Access,
-											Standard.BaseClasses.Enums.eDBMS.AccessODBC
-											sOrtMakro = CStr(NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Ort", "tblGeometrie", "Flag_Deleted=0 AND LTRIM(RTRIM(UPPER(Nummer))) LIKE UPPER(" & FormatValue(sTemp.Trim, True, True, "", Standard.BaseClasses.Enums.eDBMS.None, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), ""))
+										Case Standard.BaseClasses.Enums.eDBMS.eAccess,
+											Standard.BaseClasses.Enums.eDBMS.eAccess
+											sOrtMakro = CStr(NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Ort", "tblGeometrie", "Flag_Deleted=0 AND LTRIM(RTRIM(UPPER(Nummer))) LIKE UPPER(" & FormatValue(sTemp.Trim, True, True, "", Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), ""))
 										Case Else
-											sOrtMakro = CStr(NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Ort", "tblGeometrie", "Flag_Deleted=0 AND LTRIM(RTRIM(Nummer)) LIKE " & FormatValue(sTemp.Trim, True, True, "", Standard.BaseClasses.Enums.eDBMS.None, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), ""))
+											sOrtMakro = CStr(NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Ort", "tblGeometrie", "Flag_Deleted=0 AND LTRIM(RTRIM(Nummer)) LIKE " & FormatValue(sTemp.Trim, True, True, "", Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), ""))
 									End Select
 								End If
 

@@ -29,7 +29,7 @@ Public Class clsImport_File_Beobachtungen_Properties
     Public Property FieldName_MTBQ As String = ""
     Public Property FieldName_Raster As String = ""
     Public Property FieldName_Toleranz As String = ""
-    Public Property Standard_EPSG As Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems = Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.EPSG_WGS84
+    Public Property Standard_EPSG As Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems = Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84
     Public Property Standard_ID_Toleranz As Integer = 0
     Public Property TableName As String = ""
     Public Property CreateOrtszuordnung As clsEnums.eCreateOrtszuordnung = clsEnums.eCreateOrtszuordnung.Point

@@ -463,7 +463,7 @@ Public Class clsImport_FischartenKataster
 
 
     Select Case _App.Database.DBMS
-      Case eDBMS.MS_Access_2000, eDBMS.MS_Access_2007
+      Case eDBMS.eAccess, eDBMS.eAccess
         ' In the Access branch, both sides are upper-cased for a case-insensitive match. The other
         ' branch compares the trimmed value without UPPER. Quotes are doubled so the number can go
         ' into the SQL literal.
@@ -762,7 +762,7 @@ Public Class clsImport_FischartenKataster
                 ' Suchen des SOLL-Wertes in der IDURef-Liste
                 If myCurValue.Trim <> "" Then
                   Select Case _App.Database.DBMS
-                    Case eDBMS.MS_Access_2000, eDBMS.MS_Access_2007
+                    Case eDBMS.eAccess, eDBMS.eAccess
                       CurID_URef = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "RTRIM(LTRIM(UPPER(ItemValue))) LIKE UPPER('" & myCurValue.Trim.Replace("'", "''") & "')", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0)
 
                     Case Else

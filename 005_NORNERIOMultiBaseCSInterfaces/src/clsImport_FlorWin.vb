@@ -330,7 +330,7 @@ Public Class clsImport_FlorWin
 
             Dim sGUID As String
             Select Case _App.Database.DBMS
-                Case Standard.BaseClasses.Enums.eDBMS.Access, Standard.BaseClasses.Enums.eDBMS.AccessNew
+                Case Standard.BaseClasses.Enums.eDBMS.eAccess, Standard.BaseClasses.Enums.eDBMS.eAccess
                     ' Single quotes are doubled to keep the name inside the SQL string literal.
                     sGUID = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Sammlung", "tblSammlung", "LTRIM(RTRIM(UPPER(Sammlung))) LIKE UPPER('" & sSammlung.Trim.Replace("'", "''") & "')", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString
                 Case Else
@@ -447,7 +447,7 @@ Public Class clsImport_FlorWin
             If (_Mapping_Herkunft.ContainsKey(sHerkunft.ToLower)) Then Return _Mapping_Herkunft.Item(sHerkunft.ToLower)
             '-----------------------------------------------------------------------------------
             Select Case _App.Database.DBMS
-                Case Standard.BaseClasses.Enums.eDBMS.Access, Standard.BaseClasses.Enums.eDBMS.AccessNew
+                Case Standard.BaseClasses.Enums.eDBMS.eAccess, Standard.BaseClasses.Enums.eDBMS.eAccess
                     sGUID = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Herkunft", "tblHerkunft", "LTRIM(RTRIM(UPPER(Herkunft))) LIKE UPPER('" & sHerkunft.Trim.Replace("'", "''") & "')", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString
                 Case Else
                     sGUID = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Herkunft", "tblHerkunft", "LTRIM(RTRIM(Herkunft)) LIKE '" & sHerkunft.Trim.Replace("'", "''") & "'", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString
@@ -479,7 +479,7 @@ Public Class clsImport_FlorWin
             If (_Mapping_Beobachter.ContainsKey(sBeobachter.ToLower)) Then Return _Mapping_Beobachter.Item(sBeobachter.ToLower)
             '-----------------------------------------------------------------------------------
             Select Case _App.Database.DBMS
-                Case Standard.BaseClasses.Enums.eDBMS.Access, Standard.BaseClasses.Enums.eDBMS.AccessNew
+                Case Standard.BaseClasses.Enums.eDBMS.eAccess, Standard.BaseClasses.Enums.eDBMS.eAccess
                     sGUID = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Beobachter", "tblBeobachter", "LTRIM(RTRIM(UPPER(Beobachter))) LIKE UPPER('" & sBeobachter.Trim.Replace("'", "''") & "')", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString
                 Case Else
                     sGUID = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Beobachter", "tblBeobachter", "LTRIM(RTRIM(Beobachter)) LIKE '" & sBeobachter.Trim.Replace("'", "''") & "'", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString
@@ -492,7 +492,7 @@ Public Class clsImport_FlorWin
             Dim sBeobachterNew = _App.NetObjects.Functions.OptimizeBeobachterName(sBeobachter)
 
             Select Case _App.Database.DBMS
-                Case Standard.BaseClasses.Enums.eDBMS.Access, Standard.BaseClasses.Enums.eDBMS.AccessNew
+                Case Standard.BaseClasses.Enums.eDBMS.eAccess, Standard.BaseClasses.Enums.eDBMS.eAccess
                     sGUID = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Beobachter", "tblBeobachter", "LTRIM(RTRIM(UPPER(Beobachter))) LIKE UPPER('" & Replace(CStr(sBeobachterNew), "'", "''") & "')", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString
                 Case Else
                     sGUID = NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Beobachter", "tblBeobachter", "LTRIM(RTRIM(Beobachter)) LIKE '" & Replace(CStr(sBeobachterNew), "'", "''") & "'", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString

@@ -337,7 +337,7 @@ Public Class clsImport_FloraMV
             Dim ID_Art As Integer
 
             Select Case _App.Database.DBMS
-                Case Standard.BaseClasses.Enums.eDBMS.SQLServer, Standard.BaseClasses.Enums.eDBMS.SQLServerCompact
+                Case Standard.BaseClasses.Enums.eDBMS.eSQLServer, Standard.BaseClasses.Enums.eDBMS.eSQLServerCompact
                     ds = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection,
                                           "SELECT ID_Art AS ID_Art, ID_Art_SubSystem AS ID_Art_SubSystem FROM tblArtenIDMapping WHERE UPPER(SubSystem)=UPPER('GermanSL')", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction)
                 Case Else
@@ -357,7 +357,7 @@ Public Class clsImport_FloraMV
             Next
 
             Select Case _App.Database.DBMS
-                Case Standard.BaseClasses.Enums.eDBMS.SQLServer, Standard.BaseClasses.Enums.eDBMS.SQLServerCompact
+                Case Standard.BaseClasses.Enums.eDBMS.eSQLServer, Standard.BaseClasses.Enums.eDBMS.eSQLServerCompact
                     _App.NetObjects.ArtData.AddArtData("ID_Art IN (SELECT ID_Art FROM tblArtenIDMapping WHERE UPPER(SubSystem)=UPPER('GermanSL'))", _App.Database.OLEDBConnection, _App.Database.OLEDBTransaction)
                 Case Else
                     _App.NetObjects.ArtData.AddArtData("ID_Art IN (SELECT ID_Art FROM tblArtenIDMapping WHERE SubSystem='GermanSL')", _App.Database.OLEDBConnection, _App.Database.OLEDBTransaction)

@@ -80,7 +80,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
             If DatenblockGUIDs.Length > 0 Then DatenblockGUIDs.Append(",")
             Select Case ImportType
                 Case eImportType.Online
-                    DatenblockGUIDs.Append(FormatGUID(GUIDArray.Item(i), eDBMS.MSAccess, ",", True))
+                    DatenblockGUIDs.Append(FormatGUID(GUIDArray.Item(i), eDBMS.eAccess, ",", True))
                 Case eImportType.Dataset
                     ' The dataset source filters with DataTable expression syntax, so braces are
                     ' stripped and the value is converted to System.Guid.
@@ -119,7 +119,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                     If DatenblockGUIDs.Length > 0 Then DatenblockGUIDs.Append(",")
                     Select Case ImportType
                         Case eImportType.Online
-                            DatenblockGUIDs.Append(FormatGUID(clsGlobalFunctions.NZ(Row(Me.Item(oTable).GUIDFieldName), "").ToString, eDBMS.MSAccess, ",", True))
+                            DatenblockGUIDs.Append(FormatGUID(clsGlobalFunctions.NZ(Row(Me.Item(oTable).GUIDFieldName), "").ToString, eDBMS.eAccess, ",", True))
                         Case eImportType.Dataset
                             DatenblockGUIDs.Append("Convert('" + clsGlobalFunctions.FormatGUID_Std(clsGlobalFunctions.NZ(Row(Me.Item(oTable).GUIDFieldName), "").ToString).Replace("{", "").Replace("}", "") + "', 'System.Guid')")
                         Case eImportType.DataBase
@@ -156,16 +156,16 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                                 ' The ",GUID" form is tried first so the separator goes with the
                                 ' GUID. The first entry has no leading comma and falls back to
                                 ' "GUID,".
-                                If DatenblockGUIDs.ToString().Contains("," + FormatGUID(_GUIDs_Temp_Exclude.Item(k), eDBMS.MSAccess, ",", True)) Then
-                                    DatenblockGUIDs.Replace("," + FormatGUID(_GUIDs_Temp_Exclude.Item(k), eDBMS.MSAccess, ",", True), "")
+                                If DatenblockGUIDs.ToString().Contains("," + FormatGUID(_GUIDs_Temp_Exclude.Item(k), eDBMS.eAccess, ",", True)) Then
+                                    DatenblockGUIDs.Replace("," + FormatGUID(_GUIDs_Temp_Exclude.Item(k), eDBMS.eAccess, ",", True), "")
                                 Else
-                                    DatenblockGUIDs.Replace(FormatGUID(_GUIDs_Temp_Exclude.Item(k), eDBMS.MSAccess, ",", True) + ",", "")
+                                    DatenblockGUIDs.Replace(FormatGUID(_GUIDs_Temp_Exclude.Item(k), eDBMS.eAccess, ",", True) + ",", "")
                                 End If
                             Case eImportType.Dataset
-                                If DatenblockGUIDs.ToString().Contains("," + FormatGUID(_GUIDs_Temp_Exclude.Item(k), eDBMS.MSAccess, ",", True)) Then
-                                    DatenblockGUIDs.Replace("," + FormatGUID(_GUIDs_Temp_Exclude.Item(k), eDBMS.MSAccess, ",", True), "")
+                                If DatenblockGUIDs.ToString().Contains("," + FormatGUID(_GUIDs_Temp_Exclude.Item(k), eDBMS.eAccess, ",", True)) Then
+                                    DatenblockGUIDs.Replace("," + FormatGUID(_GUIDs_Temp_Exclude.Item(k), eDBMS.eAccess, ",", True), "")
                                 Else
-                                    DatenblockGUIDs.Replace(FormatGUID(_GUIDs_Temp_Exclude.Item(k), eDBMS.MSAccess, ",", True) + ",", "")
+                                    DatenblockGUIDs.Replace(FormatGUID(_GUIDs_Temp_Exclude.Item(k), eDBMS.eAccess, ",", True) + ",", "")
                                 End If
                             Case eImportType.DataBase
                                 If DatenblockGUIDs.ToString().Contains("," + FormatGUID(_GUIDs_Temp_Exclude.Item(k), Cnn, ",", True)) Then
@@ -376,14 +376,14 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
         ' is set. PostGIS always inserts row by row. The third argument is True for every listed
         ' DBMS and False only for the rest.
         Select Case Application.Database.DBMS
-            Case eDBMS.SQLite
+            Case eDBMS.eSQLite
                 If Properties.ImportAsBulk Then
                     Return InsertDataset_Insert_Bulk(nTable, oDataSet.Tables(0), UseProgressSteps, True)
                 Else
                     Return InsertDataset_Insert(nTable, oDataSet.Tables(0), True, UseProgressSteps, True)
                 End If
 
-            Case eDBMS.OracleSpatial
+            Case eDBMS.eOracle
                 If Properties.ImportAsBulk Then
                     Dim result = InsertDataset_Insert_Bulk(nTable, oDataSet.Tables(0), UseProgressSteps, True)
                     Return result
@@ -392,14 +392,14 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                     Return result
                 End If
 
-            Case eDBMS.PostgreSQL
+            Case eDBMS.ePostGreSQL
                 If Properties.ImportAsBulk Then
                     Return InsertDataset_Insert_Bulk(nTable, oDataSet.Tables(0), UseProgressSteps, True)
                 Else
                     Return InsertDataset_Insert(nTable, oDataSet.Tables(0), True, UseProgressSteps, True)
                 End If
 
-            Case eDBMS.PostgresPostGIS
+            Case eDBMS.ePostGreSQL
                 Return InsertDataset_Insert(nTable, oDataSet.Tables(0), True, UseProgressSteps, True)
             Case Else
                 Return InsertDataset_Insert(nTable, oDataSet.Tables(0), False, UseProgressSteps, True)

@@ -139,7 +139,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
 
             If UseMultiInsert Then
                 Select Case Application.Database.DBMS
-                    Case Enums.eDBMS.Oracle
+                    Case Enums.eDBMS.eOracle
                         sSQL.Append("INTO " & Me(oTable).TableName & " (")
                         _MultiImportRows = 100
                     Case Else
@@ -293,7 +293,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
 
                 'Werte für WHERE übergeben:
                 'ODBC-Driver bei Oracle funktioniert nicht!!!
-                If Application.Database.DBMS = Enums.eDBMS.Oracle Then
+                If Application.Database.DBMS = Enums.eDBMS.eOracle Then
                     If MemoFieldsID.Count > 0 Then
                         Select Case sKeyFieldDataType.ToLower
                             Case "Int".ToLower, "Int32".ToLower, "Int64".ToLower, "Byte".ToLower
@@ -643,7 +643,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                                 sValue = sValue.Replace(ChrW(0), "")
 
                                 Select Case Application.Database.DBMS
-                                    Case Enums.eDBMS.Oracle
+                                    Case Enums.eDBMS.eOracle
                                         If MemoFieldsID.Contains(oColumn.ColumnName.ToUpper) Then
                                             If sValue.Length > 4000 Then
                                                 sValue = "''"
@@ -725,7 +725,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
 
                     Select Case Application.Database.DBMS
 
-                        Case Enums.eDBMS.Oracle
+                        Case Enums.eDBMS.eOracle
                             sCommand.Append(sSQL.ToString & "(" & sValues.ToString & ") ")
 
                         Case Else
@@ -741,7 +741,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
 
                         Dim sInsertText As String
                         Select Case Application.Database.DBMS
-                            Case Enums.eDBMS.Oracle
+                            Case Enums.eDBMS.eOracle
                                 sInsertText = "INSERT ALL " & sCommand.ToString & " SELECT 1 FROM DUAL"
                             Case Else
                                 sInsertText = sSQL.ToString & sCommand.ToString
@@ -763,7 +763,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
 
                 Dim sInsertText As String
                 Select Case Application.Database.DBMS
-                    Case Enums.eDBMS.Oracle
+                    Case Enums.eDBMS.eOracle
                         sInsertText = "INSERT ALL " & sCommand.ToString & " SELECT 1 FROM DUAL"
                     Case Else
                         sInsertText = sSQL.ToString & sCommand.ToString

@@ -82,13 +82,13 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
             sbSQL.Append("ID_AddIn=14 AND ")
 
             Select Case Application.Database.DBMS
-                Case eDBMS.SQL_Server
+                Case eDBMS.eSQLServer
                     sbSQL.Append("ISNULL(Aktenzeichen,'')=''")
-                Case eDBMS.Oracle
+                Case eDBMS.eOracle
                     ' Oracle stores an empty string as NULL, so NULL is mapped to a single
                     ' space and compared with that.
                     sbSQL.Append("NVL(Aktenzeichen,' ')=' '")
-                Case eDBMS.PostgreSQL
+                Case eDBMS.ePostGreSQL
                     sbSQL.Append("COALESCE(Aktenzeichen,'')=''")
                 Case Else
                     ' Other database systems spell out both the empty and the NULL case.
@@ -296,7 +296,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
 
             Select Case Me.ImportType
                 Case eImportType.Online
-                    sbSQL.Append(FormatGUID(oGUIDs_Regionen(i), eDBMS.SQL_Server, ",", True))
+                    sbSQL.Append(FormatGUID(oGUIDs_Regionen(i), eDBMS.eSQLServer, ",", True))
                 Case eImportType.Dataset
                     ' The Dataset import filters with DataColumn expression syntax, so the
                     ' GUID goes in without braces and is turned into a Guid by Convert.
@@ -394,7 +394,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
 
             Select Case Me.ImportType
                 Case eImportType.Online
-                    sbSQL.Append(FormatGUID(oGUIDs_Orte(i), eDBMS.SQL_Server, ",", True))
+                    sbSQL.Append(FormatGUID(oGUIDs_Orte(i), eDBMS.eSQLServer, ",", True))
                 Case eImportType.Dataset
                     sbSQL.Append("Convert('" & FormatGUID_Std(oGUIDs_Orte(i)).Replace("{", "").Replace("}", "") & "', 'System.Guid')")
                 Case eImportType.DataBase
@@ -464,7 +464,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
 
             Select Case Me.ImportType
                 Case eImportType.Online
-                    sbSQL.Append(FormatGUID(sGUID, eDBMS.SQL_Server, ",", True))
+                    sbSQL.Append(FormatGUID(sGUID, eDBMS.eSQLServer, ",", True))
                 Case eImportType.Dataset
                     sbSQL.Append("Convert('" & FormatGUID_Std(sGUID).Replace("{", "").Replace("}", "") & "', 'System.Guid')")
                 Case eImportType.DataBase
@@ -517,7 +517,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
 
             Select Case Me.ImportType
                 Case eImportType.Online
-                    sbSQL.Append(FormatGUID(sGUID, eDBMS.SQL_Server, ",", True))
+                    sbSQL.Append(FormatGUID(sGUID, eDBMS.eSQLServer, ",", True))
                 Case eImportType.Dataset
                     sbSQL.Append("Convert('" & FormatGUID_Std(sGUID).Replace("{", "").Replace("}", "") & "', 'System.Guid')")
                 Case eImportType.DataBase

@@ -185,7 +185,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
 
             Select Case ImportType
                 Case eImportType.Online
-                    strWhereOnline.Append(clsGlobalFunctions.FormatGUID(oGUIDsChanged(i), eDBMS.SQL, ",", True))
+                    strWhereOnline.Append(clsGlobalFunctions.FormatGUID(oGUIDsChanged(i), eDBMS.eSQLServer, ",", True))
                 Case eImportType.Dataset
                     ' The dataset filter is a DataTable expression. The GUID is compared as
                     ' System.Guid, with its braces removed, instead of as text.
@@ -273,7 +273,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
 
                     Select Case ImportType
                         Case eImportType.Online
-                            strWhereOnline.Append(clsGlobalFunctions.FormatGUID(NZ(oRow(Me(oTable).GUIDFieldName), "").ToString, eDBMS.SQL, ",", True))
+                            strWhereOnline.Append(clsGlobalFunctions.FormatGUID(NZ(oRow(Me(oTable).GUIDFieldName), "").ToString, eDBMS.eSQLServer, ",", True))
                         Case eImportType.Dataset
                             strWhereOnline.Append($"Convert('{clsGlobalFunctions.FormatGUID_Std(NZ(oRow(Me(oTable).GUIDFieldName), "").ToString).Replace("{", "").Replace("}", "")}', 'System.Guid')")
                         Case eImportType.DataBase
@@ -565,7 +565,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                     ' Oracle and SQL Server can insert in bulk when that is configured.
                     ' PostgreSQL and the non-bulk path pass True as the third argument, while
                     ' all other database systems pass False.
-                    Case eDBMS.Oracle, eDBMS.SQL
+                    Case eDBMS.eOracle, eDBMS.eSQLServer
                         If Properties.ImportAsBulk Then
                             If InsertDataset_Insert_Bulk(oTable, oDatatable_DE, False, False) = False Then
                                 Return False
@@ -575,7 +575,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                                 Return False
                             End If
                         End If
-                    Case eDBMS.PostGreSQL
+                    Case eDBMS.ePostGreSQL
                         If InsertDataset_Insert(oTable, oDatatable_DE, True, False, False) = False Then
                             Return False
                         End If

@@ -560,21 +560,21 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
 
 			If Not tbInsert Is Nothing Then
 				Select Case Application.Database.DBMS
-					Case eDBMS.SQLServer_CE40
+					Case eDBMS.eSQLServerCompact
 						If Properties.ImportAsBulk Then
 							If InsertDataset_Insert_Bulk(oTable, tbInsert, False, False) = False Then Return False
 						Else
 							If InsertDataset_Insert(oTable, tbInsert, True, False, False) = False Then Return False
 						End If
 
-					Case eDBMS.MSAccess
+					Case eDBMS.eAccess
 						If Properties.ImportAsBulk Then
 							If InsertDataset_Insert_Bulk(oTable, tbInsert, False, False) = False Then Return False
 						Else
 							If InsertDataset_Insert(oTable, tbInsert, True, False, False) = False Then Return False
 						End If
 
-					Case eDBMS.PostgreSQL
+					Case eDBMS.ePostGreSQL
 						If InsertDataset_Insert(oTable, tbInsert, True, False, False) = False Then Return False
 
 					Case Else

@@ -568,7 +568,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                 If nDataset.Tables(0).Rows.Count > 0 Then
                   ShowProgressExtraText("Verarbeite tblRingnummerAlias...")
                   Select Case Application.Database.DBMS
-                    Case eDBMS.DBMS_ACE, eDBMS.DBMS_JET
+                    Case eDBMS.eAccess, eDBMS.eAccess
                       nDsKomplett = Application.NetObjects.Access.GetDataSet(Application.Database.OLEDBConnection, "SELECT * FROM tblRingnummerAlias WHERE GUID_Daten IN (" & oSB_Target.ToString & ")", CommandTimeOut, False, Application.Database.OLEDBTransaction, True, 0)
                     Case Else '----> Geht nicht mit Access DBMS, da die Datenmenge zu groß ist ...
                       nDsKomplett = Application.NetObjects.Access.GetDataSet(Application.Database.OLEDBConnection, "SELECT * FROM tblRingnummerAlias WHERE GUID_Daten IN (" & oSB_Target.ToString & ")", CommandTimeOut, False, Application.Database.OLEDBTransaction, True, 0)

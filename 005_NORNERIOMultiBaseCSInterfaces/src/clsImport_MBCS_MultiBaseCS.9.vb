@@ -330,7 +330,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                     Case Else
                         sValue = FormatValue(oDataRow_Source(item.ColumnName).ToString(), True, False, "", Application.Database.DBMS, Tables.clsFunctions.IsUnicodeField(Me(oTable).TableName, item.ColumnName), False, False)
                         sValue = sValue.Replace(Chr(0), "")
-                        If Application.Database.DBMS = eDBMS.Oracle Then
+                        If Application.Database.DBMS = eDBMS.eOracle Then
                             If strMemoFields.Contains(item.ColumnName.ToUpper()) AndAlso sValue.Length > 4000 Then
                                 sValue = "''"
                                 Application.NetObjects.Functions.OracleUpdateCLOB_Add(Me(oTable).TableName, item.ColumnName, oDataRow_Source(item.ColumnName).ToString(), sCLOBWhere)

@@ -172,7 +172,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
             ' On MS SQL the column is upper-cased before being compared with the query
             ' fragment. Other DBMS compare the column as stored.
             Select Case Application.Database.DBMS
-                Case Standard.BaseClasses.Enums.eDBMS.msSQL
+                Case Standard.BaseClasses.Enums.eDBMS.eSQLServer
                     oReader = Application.Database.GetDataset("SELECT GUID_Daten AS GUID_Daten FROM tblDaten WHERE UPPER(GUID_Daten) IN (" & ActQuery & ")")
                 Case Else
                     oReader = Application.Database.GetDataset("SELECT GUID_Daten AS GUID_Daten FROM tblDaten WHERE GUID_Daten IN (" & ActQuery & ")")

@@ -84,7 +84,7 @@ Public Class clsImport_MBRef_Referenzlistenupdate
         For lIndex = 0 To oTables.Count - 1
             If oTables(lIndex).IsReferenzDBTable Then
                 Select Case Application.Database.DBMS
-                    Case Enums.eDBMS.SQLCE, Enums.eDBMS.SQLCrypt
+                    Case Enums.eDBMS.eSQLServerCompact, Enums.eDBMS.eSQLServerCompact
                         If oTables(lIndex).IsExcludeReferenzOnSDF Then Continue For
                 End Select
                 _Work_Tables.Add(oTables(lIndex))
@@ -227,7 +227,7 @@ Public Class clsImport_MBRef_Referenzlistenupdate
                 If UseTransaction Then Application.Database.BeginTransaction()
 
                 Select Case Application.Database.DBMS
-                    Case Enums.eDBMS.SQLServer, Enums.eDBMS.PostgreSQL
+                    Case Enums.eDBMS.eSQLServer, Enums.eDBMS.ePostGreSQL
                         If ShowProgress Then
                             _Progress = New Forms.frmProgress(False)
                             With _Progress
@@ -339,7 +339,7 @@ Public Class clsImport_MBRef_Referenzlistenupdate
                     ' are bulk copied in one call on SQL Server, Oracle and PostgreSQL.
                     Case clsTables.eTables.tblAlterhx_Ref, clsTables.eTables.tblErhaltungszustand_Ref
                         Select Case Application.Database.DBMS
-                            Case Enums.eDBMS.SQLCrypt
+                            Case Enums.eDBMS.eSQLServerCompact
                                 If oTable.IsExcludeReferenzOnSDF Then Continue For
                                 bRet = bRet And FillTable(oTable)
                             Case Else
@@ -347,21 +347,21 @@ Public Class clsImport_MBRef_Referenzlistenupdate
                         End Select
                     Case clsTables.eTables.tblStrukturelement
                         Select Case Application.Database.DBMS
-                            Case Enums.eDBMS.SQLServer, Enums.eDBMS.Oracle
+                            Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eOracle
                                 bRet = bRet And FillTableSQLBulk(oTable, 25000)
-                            Case Enums.eDBMS.SQLCrypt
+                            Case Enums.eDBMS.eSQLServerCompact
                                 If oTable.IsExcludeReferenzOnSDF Then Continue For
                                 bRet = bRet And FillTable(oTable)
-                            Case Enums.eDBMS.PostgreSQL
+                            Case Enums.eDBMS.ePostGreSQL
                                 bRet = bRet And FillTableSQLBulk(oTable, 25000)
                             Case Else
                                 bRet = bRet And FillTable(oTable)
                         End Select
                     Case Else
                         Select Case Application.Database.DBMS
-                            Case Enums.eDBMS.SQLServer, Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+                            Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
                                 bRet = bRet And FillTableSQLBulk(oTable, 0)
-                            Case Enums.eDBMS.SQLCrypt
+                            Case Enums.eDBMS.eSQLServerCompact
                                 If oTable.IsExcludeReferenzOnSDF Then Continue For
                                 bRet = bRet And FillTable(oTable)
                             Case Else
@@ -432,7 +432,7 @@ Public Class clsImport_MBRef_Referenzlistenupdate
             System.Windows.Forms.Application.DoEvents()
 
             Select Case Application.Database.DBMS
-                Case Enums.eDBMS.SQLServer, Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+                Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
                     If UseTruncateTable Then
                         'Kein TRUNCATE bei unten angeführten Tabellen und Datenbanken, da nur Delete Datensätze umfasst!
                         Select Case oTable.TableName.Trim.ToLower
@@ -457,7 +457,7 @@ Public Class clsImport_MBRef_Referenzlistenupdate
 
         _ID_Arts = New List(Of Integer)
         Select Case Application.Database.DBMS
-            Case Enums.eDBMS.SQLCE, Enums.eDBMS.SQLCrypt
+            Case Enums.eDBMS.eSQLServerCompact, Enums.eDBMS.eSQLServerCompact
                 ' The distinct ID_Art values of the existing data decide later which reference
                 ' rows are kept on SQLCE and SQLCrypt. NULL is stored as 0. For other DBMS the
                 ' list stays empty and is not consulted.
@@ -576,7 +576,7 @@ Public Class clsImport_MBRef_Referenzlistenupdate
         If _Progress.IsWithMaster Then SetProgressValues(oTableData.Rows.Count, 0)
 
         Select Case Application.Database.DBMS
-            Case Enums.eDBMS.SQLServer, Enums.eDBMS.Oracle
+            Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eOracle
                 ' Multi-row statements are only built for SQL Server and Oracle. Every other DBMS
                 ' gets one INSERT per row.
                 InsertDataset_Insert(oTable, oTableData, True, _Progress.IsWithMaster)
@@ -681,11 +681,11 @@ Public Class clsImport_MBRef_Referenzlistenupdate
                 ' every row at once.
                 If oTableDataBulk.Rows.Count > lMaxBulkRows Or lRowRefIndex = oTableRef.Rows.Count - 1 Then
                     Select Case DBMS(Application.Database.OLEDBConnection)
-                        Case Enums.eDBMS.SQLServer
+                        Case Enums.eDBMS.eSQLServer
                             Application.NetObjects.Access.SQLBulkInsert(Application.Database.OLEDBConnection, oTable.TableName, oTableDataBulk, 0, Application.Database.OLEDBTransaction, 0, oTable.BulkRemoveDoubleQuotes)
-                        Case Enums.eDBMS.Oracle
+                        Case Enums.eDBMS.eOracle
                             Application.NetObjects.Access.OracleBulkInsert(Application.Database.OLEDBConnection, oTable.TableName, oTableDataBulk, 0, Nothing, 0, oTable.BulkRemoveDoubleQuotes)
-                        Case Enums.eDBMS.PostgreSQL
+                        Case Enums.eDBMS.ePostGreSQL
                             Application.NetObjects.Access.PostgreSQLBulkInsert(Application.Database.OLEDBConnection, oTable.TableName, oTableDataBulk, oTable.BulkRemoveDoubleQuotes)
                     End Select
 
@@ -697,11 +697,11 @@ Public Class clsImport_MBRef_Referenzlistenupdate
 
         If lMaxBulkRows = 0 Then
             Select Case DBMS(Application.Database.OLEDBConnection)
-                Case Enums.eDBMS.SQLServer
+                Case Enums.eDBMS.eSQLServer
                     Application.NetObjects.Access.SQLBulkInsert(Application.Database.OLEDBConnection, oTable.TableName, oTableDataBulk, 0, Application.Database.OLEDBTransaction, 0, oTable.BulkRemoveDoubleQuotes)
-                Case Enums.eDBMS.Oracle
+                Case Enums.eDBMS.eOracle
                     Application.NetObjects.Access.OracleBulkInsert(Application.Database.OLEDBConnection, oTable.TableName, oTableDataBulk, 0, Nothing, 0, oTable.BulkRemoveDoubleQuotes)
-                Case Enums.eDBMS.PostgreSQL
+                Case Enums.eDBMS.ePostGreSQL
                     Application.NetObjects.Access.PostgreSQLBulkInsert(Application.Database.OLEDBConnection, oTable.TableName, oTableDataBulk, oTable.BulkRemoveDoubleQuotes)
             End Select
         End If
@@ -764,7 +764,7 @@ Public Class clsImport_MBRef_Referenzlistenupdate
             sColumn = oDataColumn.ColumnName
 
             Select Case Application.Database.DBMS
-                Case Enums.eDBMS.SQLCE
+                Case Enums.eDBMS.eSQLServerCompact
                     ' Password is bracketed on SQLCE so the column name is not read as a keyword.
                     ' Only the field list is affected.
                     If sColumn.Trim.ToLower = "password" Then sColumn = "[Password]"
@@ -793,7 +793,7 @@ Public Class clsImport_MBRef_Referenzlistenupdate
 
             ' Falls Arten vorhanden sind (nur bei SDF), die für MBApp genutzt werden sollen, diese verwenden, ansonsten zum Nächsten springen...
             Select Case Application.Database.DBMS
-                Case Enums.eDBMS.SQLCE, Enums.eDBMS.SQLCrypt
+                Case Enums.eDBMS.eSQLServerCompact, Enums.eDBMS.eSQLServerCompact
                     If _ID_Arts IsNot Nothing Then
                         If oRow.Table.Columns.Contains("ID_Art") Then
                             ' On SQLCE and SQLCrypt, rows whose ID_Art is not used in tblDaten are
@@ -811,7 +811,7 @@ Public Class clsImport_MBRef_Referenzlistenupdate
                 sKeyValue = NZ(oRow.Item(oTable.KeyFieldName), "")
             End If
 
-            If Application.Database.DBMS = Enums.eDBMS.Oracle Then
+            If Application.Database.DBMS = Enums.eDBMS.eOracle Then
                 If lMemoFields.Count > 0 Then
                     Select Case oTable.KeyFieldDataType.Name.ToLower
                         Case "Int".ToLower, "Int32".ToLower, "Int64".ToLower, "Byte".ToLower
@@ -892,7 +892,7 @@ Public Class clsImport_MBRef_Referenzlistenupdate
                                     ' string literal.
                                     sValue = "'" & oRow(oDataColumn.ColumnName).ToString.Replace("'", "''") & "'"
 
-                                    If Application.Database.DBMS = Enums.eDBMS.Oracle Then
+                                    If Application.Database.DBMS = Enums.eDBMS.eOracle Then
                                         ' On Oracle, memo values whose quoted literal exceeds 4000
                                         ' characters are inserted as '' first. The full text is
                                         ' queued as a CLOB update keyed by sKeyWork. That update
@@ -922,7 +922,7 @@ Public Class clsImport_MBRef_Referenzlistenupdate
             Else
                 lMultiInsertRowCount += 1
                 Select Case Application.Database.DBMS
-                    Case Enums.eDBMS.Oracle
+                    Case Enums.eDBMS.eOracle
                         oBufferSQL.Append("INTO " & oTable.TableName & " ")
                         oBufferSQL.Append("(" & oBufferFields.ToString & ") ")
                         oBufferSQL.Append("VALUES ")
@@ -954,7 +954,7 @@ Public Class clsImport_MBRef_Referenzlistenupdate
 
         If UseMultiInsert = True And lMultiInsertRowCount > 0 Then
             Select Case Application.Database.DBMS
-                Case Enums.eDBMS.Oracle
+                Case Enums.eDBMS.eOracle
                     sSQL = "INSERT ALL " & oBufferSQL.ToString & "SELECT * FROM dual"
                     Application.NetObjects.Access.Execute(Application.Database.OLEDBConnection, sSQL, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True)
                 Case Else

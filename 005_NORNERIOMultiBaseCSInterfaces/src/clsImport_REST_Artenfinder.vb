@@ -287,7 +287,7 @@ Public Class clsImport_REST_Artenfinder
 		If Not _Mapping_Beobachter_Founded.ContainsKey(BeobachterName.Trim.ToLower) Then
 			NewBeobachtername = Application.NetObjects.Functions.OptimizeBeobachterName(BeobachterName)
 			Select Case Application.Database.DBMS
-				Case eDBMS.Access, eDBMS.MSSQLServer
+				Case eDBMS.eAccess, eDBMS.eSQLServer
 					' Access and SQL Server compare upper-cased values. Other DBMS compare the
 					' text as given. Single quotes are doubled to keep the SQL literal intact.
 					GUID_Beobachter = NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Beobachter", "tblBeobachter", "RTRIM(LTRIM(UPPER(Beobachter))) LIKE UPPER('" & NewBeobachtername.Trim.Replace("'", "''") & "')", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), "").ToString

@@ -6,7 +6,7 @@ Imports NORNERIO.Standard.BaseClasses.Enums
 ''' </summary>
 Public Class clsImport_REST_Artenfinder_Properties
 
-    Public Property Bundesland As eBundeslaender = eBundeslaender.DebugDefault
+    Public Property Bundesland As eBundeslaender = eBundeslaender.None
 
     Public Property GUID_Herkunft As String = ""
 

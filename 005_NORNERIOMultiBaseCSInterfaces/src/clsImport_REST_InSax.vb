@@ -680,7 +680,7 @@ Public Class clsImport_REST_InSax
     End If
 
     If (GUID_Sammlung.IsGUID = True) Then
-      avalue = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Sammlung, GUID_Sammlung, eSprache.Deutsch)
+      avalue = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Sammlung, GUID_Sammlung, eSprache.German)
       If (avalue.Trim = "") Then
         If (Sammlung.Trim = "") Then
           Return ""
@@ -745,7 +745,7 @@ Public Class clsImport_REST_InSax
     End If
 
     If (GUID_Herkunft.IsGUID = True) Then
-      avalue = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Herkunft, GUID_Herkunft, eSprache.Deutsch)
+      avalue = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Herkunft, GUID_Herkunft, eSprache.German)
       If (avalue.Trim = "") Then
         If (Herkunft.Trim = "") Then
           Return ""
@@ -812,7 +812,7 @@ Public Class clsImport_REST_InSax
     End If
 
     If (GUID_Beobachter.IsGUID = True) Then
-      avalue = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Beobachter, GUID_Beobachter, eSprache.Deutsch)
+      avalue = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Beobachter, GUID_Beobachter, eSprache.German)
       If (avalue.Trim = "") Then
         If (Beobachter.Trim = "") Then
           Return ""

@@ -1029,7 +1029,7 @@ Public Class clsImport_REST_Ornitho
             'GUID_Beobachter ist bereits gesetzt
 
             'Prüft, ob der Beobachter Vorhanden ist und lässt ihn überschreiben
-            memBeobachter = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.GUID_Beobachter, GUID_Beobachter, eSprache.Deutsch).Trim
+            memBeobachter = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.GUID_Beobachter, GUID_Beobachter, eSprache.German).Trim
 
             If memBeobachter <> "" Then
                 'Beobachter vorhanden => kann überschrieben werden

@@ -1485,7 +1485,7 @@ Public Class clsImport_REST_Werbeo
         If Not GUID_Empty(GUID_Beobachter) Then
             ' A GUID already known with a non-empty name is reused as it is, and its name is not
             ' updated.
-            If Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Beobachter, GUID_Beobachter, BaseClasses.clsEnums.eSprache.Deutsch).Trim() <> "" Then Return GUID_Beobachter
+            If Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Beobachter, GUID_Beobachter, BaseClasses.clsEnums.eSprache.German).Trim() <> "" Then Return GUID_Beobachter
 
             If Vorname.Trim() <> "" Then
                 Beobachter = Nachname.Trim() & ", " & Vorname.Trim()

@@ -261,7 +261,7 @@ Public Class clsImport_Shape_Orte_Transponiert
             Select Case Me._App.Database.DBMS
                 ' Access compares with UPPER on both sides, so the match ignores case. The other
                 ' branch leaves case handling to the database collation.
-                Case Standard.BaseClasses.Enums.eDBMS.Access, Standard.BaseClasses.Enums.eDBMS.AccessODBC
+                Case Standard.BaseClasses.Enums.eDBMS.eAccess, Standard.BaseClasses.Enums.eDBMS.eAccess
                     ' Single quotes are doubled so the value stays inside the SQL string literal.
                     IDNow = CInt(Standard.Components.clsGlobalFunctions.NZ(Me._App.NetObjects.Access.DLookup(Me._App.Database.OLEDBConnection, "ID_Reproduktion", "tblReproduktion", "RTRIM(LTRIM(UPPER(Reproduktion))) LIKE UPPER('" & Replace(Reproduktion.Trim, "'", "''") & "')", Me._App.Database.CommandTimeOut, Me._App.Database.OLEDBTransaction, True), 0))
                 Case Else
@@ -285,7 +285,7 @@ Public Class clsImport_Shape_Orte_Transponiert
             End If
 
             Select Case Me._App.Database.DBMS
-                Case Standard.BaseClasses.Enums.eDBMS.Access, Standard.BaseClasses.Enums.eDBMS.AccessODBC
+                Case Standard.BaseClasses.Enums.eDBMS.eAccess, Standard.BaseClasses.Enums.eDBMS.eAccess
                     IDNow = CInt(Standard.Components.clsGlobalFunctions.NZ(Me._App.NetObjects.Access.DLookup(Me._App.Database.OLEDBConnection, "ID_Einheit", "tblEinheiten", "RTRIM(LTRIM(UPPER(Einheit))) LIKE UPPER('" & Replace(Einheit.Trim, "'", "''") & "')", Me._App.Database.CommandTimeOut, Me._App.Database.OLEDBTransaction, True), 0))
                 Case Else
                     IDNow = CInt(Standard.Components.clsGlobalFunctions.NZ(Me._App.NetObjects.Access.DLookup(Me._App.Database.OLEDBConnection, "ID_Einheit", "tblEinheiten", "RTRIM(LTRIM(Einheit)) LIKE '" & Replace(Einheit.Trim, "'", "''") & "'", Me._App.Database.CommandTimeOut, Me._App.Database.OLEDBTransaction, True), 0))
@@ -370,7 +370,7 @@ Public Class clsImport_Shape_Orte_Transponiert
                 ' first GUID_Ort returned is used.
                 If GUID_Ort.Trim = "" Then
                     Select Case Me._App.Database.DBMS
-                        Case Standard.BaseClasses.Enums.eDBMS.Access, Standard.BaseClasses.Enums.eDBMS.AccessODBC
+                        Case Standard.BaseClasses.Enums.eDBMS.eAccess, Standard.BaseClasses.Enums.eDBMS.eAccess
                             GUID_Ort = Standard.Components.clsGlobalFunctions.NZ(Me._App.NetObjects.Access.DLookup(Me._App.Database.OLEDBConnection, "GUID_Ort", "tblGeometrie", "RTRIM(LTRIM(UPPER(Ortsbezeichnung))) LIKE UPPER('" & Replace(OrtsName.Trim, "'", "''") & "')", Me._App.Database.CommandTimeOut, Me._App.Database.OLEDBTransaction, True), "").ToString
                         Case Else
                             GUID_Ort = Standard.Components.clsGlobalFunctions.NZ(Me._App.NetObjects.Access.DLookup(Me._App.Database.OLEDBConnection, "GUID_Ort", "tblGeometrie", "RTRIM(LTRIM(Ortsbezeichnung)) LIKE '" & Replace(OrtsName.Trim, "'", "''") & "'", Me._App.Database.CommandTimeOut, Me._App.Database.OLEDBTransaction, True), "").ToString

@@ -162,7 +162,7 @@ Public Class clsImport_Table
       ' keep their defaults.
       If oRow.Table.Columns.Contains(oColumn.ColumnName) Then
         Select Case Me.Application.Database.DBMS
-          Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.PostgreSQL
+          Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
             If oRow(oColumn.ColumnName) Is DBNull.Value Then
               oDataRow(oColumn.ColumnName) = oRow(oColumn.ColumnName)
             Else

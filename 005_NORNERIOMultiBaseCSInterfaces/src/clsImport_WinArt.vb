@@ -774,11 +774,11 @@ Public Class clsImport_WinArt
 
             'Suchen
             Select Case _App.Database.DBMS
-                Case Standard.BaseClasses.Enums.eDBMS.SQLCeDB,
-                    Standard.BaseClasses.Enums.eDBMS.AccessDB
+                Case Standard.BaseClasses.Enums.eDBMS.eSQLServerCompact,
+                    Standard.BaseClasses.Enums.eDBMS.eAccess
                     GUIDText = Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Literatur", "tblLiteratur", "LTRIM(RTRIM(UPPER(Titel))) LIKE UPPER('" & Titel.Trim.Replace("'", "''") & "')", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString
-                Case Standard.BaseClasses.Enums.eDBMS.SQLServer,
-                    Standard.BaseClasses.Enums.eDBMS.PostgreSQL
+                Case Standard.BaseClasses.Enums.eDBMS.eSQLServer,
+                    Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                     GUIDText = Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Literatur", "tblLiteratur", "LTRIM(RTRIM(CAST(Titel AS varchar(MAX)))) LIKE '" & Titel.Trim.Replace("'", "''") & "'", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString
                 Case Else
                     GUIDText = Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Literatur", "tblLiteratur", "LTRIM(RTRIM(Titel)) LIKE '" & Titel.Trim.Replace("'", "''") & "'", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString
@@ -878,7 +878,7 @@ Public Class clsImport_WinArt
 
             'Suchen
             Select Case _App.Database.DBMS
-                Case Standard.BaseClasses.Enums.eDBMS.SQLCeDB, Standard.BaseClasses.Enums.eDBMS.AccessDB
+                Case Standard.BaseClasses.Enums.eDBMS.eSQLServerCompact, Standard.BaseClasses.Enums.eDBMS.eAccess
                     GUIDText = Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Beobachter", "tblBeobachter", "LTRIM(RTRIM(UPPER(Beobachter))) LIKE UPPER('" & Name.Trim.Replace("'", "''") & "')", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString
                 Case Else
                     GUIDText = Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Beobachter", "tblBeobachter", "LTRIM(RTRIM(Beobachter)) LIKE '" & Name.Trim.Replace("'", "''") & "'", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString
@@ -917,8 +917,8 @@ Public Class clsImport_WinArt
         If _Mapping_Sammlung_Founded.ContainsKey(SammlungName.Trim.ToLower) = False Then
             'Suchen
             Select Case _App.Database.DBMS
-                Case Standard.BaseClasses.Enums.eDBMS.SQLCeDB,
-                    Standard.BaseClasses.Enums.eDBMS.AccessDB
+                Case Standard.BaseClasses.Enums.eDBMS.eSQLServerCompact,
+                    Standard.BaseClasses.Enums.eDBMS.eAccess
                     GUIDText = Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Sammlung", "tblSammlung", "LTRIM(RTRIM(UPPER(Sammlung))) LIKE UPPER('" & SammlungName.Trim.Replace("'", "''") & "')", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString
                 Case Else
                     GUIDText = Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Sammlung", "tblSammlung", "LTRIM(RTRIM(Sammlung)) LIKE '" & SammlungName.Trim.Replace("'", "''") & "'", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString

@@ -169,7 +169,7 @@ Public Class clsMapping_BirdBase
     If _Mapping_Beobachter.ContainsKey(Code_Beringer) = True Then Return _Mapping_Beobachter(Code_Beringer)
 
     Select Case _App.Database.DBMS
-      Case Enums.eDBMS.Access, Enums.eDBMS.Access2007
+      Case Enums.eDBMS.eAccess, Enums.eDBMS.eAccess
         ' Access compares case-insensitively through UPPER; other systems compare the code as
         ' written, so case handling there follows the database collation.
         GUID_Beobachter = NZ(_App.Database.ExecuteScalar("SELECT GUID_Beobachter FROM tblBeobachter WHERE UPPER(Code_Beringer)=UPPER('" & Code_Beringer.Replace("'", "''") & "')"), "").ToString
@@ -194,7 +194,7 @@ Public Class clsMapping_BirdBase
     If _Mapping_Beobachter.ContainsKey(BeobachterName.Trim.ToUpper) = True Then Return _Mapping_Beobachter(BeobachterName.Trim.ToUpper)
 
     Select Case _App.Database.DBMS
-      Case Enums.eDBMS.Access, Enums.eDBMS.Access2007
+      Case Enums.eDBMS.eAccess, Enums.eDBMS.eAccess
         GUID_Beobachter = NZ(_App.Database.ExecuteScalar("SELECT GUID_Beobachter FROM tblBeobachter WHERE UPPER(Beobachter)=UPPER('" & BeobachterName.Trim.Replace("'", "''") & "')"), "").ToString
       Case Else
         GUID_Beobachter = NZ(_App.Database.ExecuteScalar("SELECT GUID_Beobachter FROM tblBeobachter WHERE Beobachter='" & BeobachterName.Trim.Replace("'", "''") & "'"), "").ToString
@@ -412,7 +412,7 @@ Public Class clsMapping_BirdBase
     If _Mapping_Herkunft.ContainsKey(PRG_Prg) = True Then Return _Mapping_Herkunft(PRG_Prg)
 
     Select Case _App.Database.DBMS
-      Case Enums.eDBMS.Access, Enums.eDBMS.Access2007
+      Case Enums.eDBMS.eAccess, Enums.eDBMS.eAccess
         Kuerzel = NZ(_App.Database.ExecuteScalar("SELECT GUID_Herkunft FROM tblHerkunft WHERE UPPER(Kuerzel) LIKE UPPER('" & PRG_Prg.Replace("'", "''") & "')"), "").ToString
       Case Else
         Kuerzel = NZ(_App.Database.ExecuteScalar("SELECT GUID_Herkunft FROM tblHerkunft WHERE Kuerzel LIKE '" & PRG_Prg.Replace("'", "''") & "'"), "").ToString
@@ -467,7 +467,7 @@ Public Class clsMapping_BirdBase
     OrtSql = Ortsbezeichnung.Replace("'", "''")
     sql = New StringBuilder
     Select Case _App.Database.DBMS
-      Case Enums.eDBMS.Access, Enums.eDBMS.Access2007
+      Case Enums.eDBMS.eAccess, Enums.eDBMS.eAccess
         sql.Append("SELECT tblGeometrie.GUID_Ort FROM tblGeometrie INNER JOIN tblGeometrieOrtstypen ON tblGeometrie.GUID_Ort=tblGeometrieOrtstypen.GUID_Ort")
         ' Three spellings are tried at once: as given, with spaces removed, and with underscores
         ' turned into spaces. LIKE still treats '%' and '_' in the input as wildcards.
@@ -483,7 +483,7 @@ Public Class clsMapping_BirdBase
     If ds.Tables(0).Rows.Count = 0 Then
       sql.Clear()
       Select Case _App.Database.DBMS
-        Case Enums.eDBMS.Access, Enums.eDBMS.Access2007
+        Case Enums.eDBMS.eAccess, Enums.eDBMS.eAccess
           sql.Append("SELECT tblGeometrie.GUID_Ort FROM tblGeometrie INNER JOIN tblGeometrieOrtstypen ON tblGeometrie.GUID_Ort=tblGeometrieOrtstypen.GUID_Ort")
           sql.Append(" WHERE (UPPER(Ortsbezeichnung) LIKE UPPER('" & OrtSql & "%') OR UPPER(Ortsbezeichnung) LIKE UPPER('" & OrtSql.Replace(" ", "") & "%') OR UPPER(Ortsbezeichnung) LIKE UPPER('" & OrtSql.Replace("_", "") & "%')) AND ID_Ortstyp IN (28,29)")
         Case Else
@@ -505,7 +505,7 @@ Public Class clsMapping_BirdBase
             ' Kuerzel for a Region or by Euring for a Landeskreis. It is cached under the input
             ' name, not the stored name, so the same input finds it next time.
             If region.Kuerzel.Trim.ToUpper = Kreisschluessel.Trim.ToUpper Then AddMappingReferenzortFromGUID(GUID_Ort, Kreisschluessel.Trim.ToUpper, Ortsbezeichnung.Trim.ToUpper)
-          Case clsEnums.eRegionTyp.Landeskreis
+          Case clsEnums.eRegionTyp.Kreis
             If region.Euring.Trim.ToUpper = Kreisschluessel.Trim.ToUpper Then AddMappingReferenzortFromGUID(GUID_Ort, Kreisschluessel.Trim.ToUpper, Ortsbezeichnung.Trim.ToUpper)
         End Select
       Next region
@@ -535,7 +535,7 @@ Public Class clsMapping_BirdBase
       For Each region As clsRegionMappingDaten In regionen
         If region.Kuerzel.Trim = "" Then Continue For
         Select Case region.ID_Regiontyp
-          Case clsEnums.eRegionTyp.Region, clsEnums.eRegionTyp.Landeskreis
+          Case clsEnums.eRegionTyp.Region, clsEnums.eRegionTyp.Kreis
             ' With no district key given, the place is filed under every Region and Landeskreis
             ' abbreviation it has, one key each. The list is taken out and added back, and a
             ' GUID is appended only once.

@@ -27,9 +27,9 @@ Public Class clsMapping_Habides
         ' Encoding.Unicode gives UTF-16 bytes, which the XML reader recognises from the first
         ' bytes without a declaration, so the umlauts come through unchanged.
         Dim ms As MemoryStream = New MemoryStream(Encoding.Unicode.GetBytes(cContent_BirdReasons))
-        Dim xPathDoc As XPath.XPathDocument = New XPath.XPathDocument(ms)
-        Dim myNavigator As XPath.XPathNavigator = xPathDoc.CreateNavigator
-        Dim xPathIterator As XPath.XPathNodeIterator
+        Dim xPathDoc As System.Xml.XPath.XPathDocument = New System.Xml.XPath.XPathDocument(ms)
+        Dim myNavigator As System.Xml.XPath.XPathNavigator = xPathDoc.CreateNavigator
+        Dim xPathIterator As System.Xml.XPath.XPathNodeIterator
 
         myNavigator.MoveToRoot()
         ' The double slash finds the rows wherever they sit below dataroot.

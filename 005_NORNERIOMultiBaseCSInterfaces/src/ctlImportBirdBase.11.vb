@@ -586,7 +586,7 @@ Partial Public Class ctlImportBirdBase
                 ' On PostgreSQL and SQL Server, both sides are upper-cased, so "Ring.XLSX"
                 ' matches "ring.xlsx". Other databases compare with a plain equals, and case
                 ' handling is left to the database.
-                Case Enums.eDBMS.PostgeSQL, Enums.eDBMS.SQLServerO14
+                Case Enums.eDBMS.ePostGreSQL, Enums.eDBMS.eSQLServer
                     ' Single quotes are doubled for the SQL literal. For example, "O'Neil.csv"
                     ' becomes 'O''Neil.csv'. Only imports of the five listed import types are
                     ' searched.

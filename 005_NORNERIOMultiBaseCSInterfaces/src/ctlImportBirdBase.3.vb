@@ -518,7 +518,7 @@ Partial Public Class ctlImportBirdBase
         ' database systems use a plain LIKE.
         If FileName.Trim.ToUpper.StartsWith("POS") Then
             Select Case _App.Database.DBMS
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLServer, NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLServerCE
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServerCompact
                     NewValue = _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*",
                           "tblImporte", "UPPER(Filename) LIKE UPPER('POS%') AND ID_Importtyp=" & 19,
                           _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
@@ -532,7 +532,7 @@ Partial Public Class ctlImportBirdBase
             NewValue += 1
         ElseIf FileName.Trim.ToUpper.Contains(".XML") Then
             Select Case _App.Database.DBMS
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLServer, NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLServerCE
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServerCompact
                     NewValue = _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*",
                           "tblImporte", "UPPER(Filename) LIKE UPPER('%.xml') AND ID_Importtyp=" & 19,
                           _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)

@@ -83,8 +83,8 @@ Partial Public Class ctlImportBirdBase
 
                     Select Case Me._App.Database.DBMS
 
-                        Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.OleDB_Access,
-                            NORNERIO.Standard.BaseClasses.Enums.eDBMS.Sql_Server_Compact_Edition
+                        Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess,
+                            NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServerCompact
 
                             ' Access and SQL Server Compact wrap both sides in UPPER, so the file
                             ' name matches regardless of case. The other branch compares the plain

@@ -64,7 +64,7 @@ Partial Public Class ctlImportBirdBase
             ' Only MSSQL and PostgreSQL continue. On any other DBMS the method ends here, and
             ' Finally clears _IsDoWork again.
             Select Case Me._App.Database.DBMS
-                Case Enums.eDBMS.MSSQL, Enums.eDBMS.PostgreSQL
+                Case Enums.eDBMS.eSQLServer, Enums.eDBMS.ePostGreSQL
                     frmProgress = New frmProgress(False, Me._App.Version.AppTitle, 0, 100, 1)
                     With frmProgress
                         .Value = 0
@@ -89,7 +89,7 @@ Partial Public Class ctlImportBirdBase
             ' Same DBMS condition as above, so frmProgress is always set when it is closed
             ' here.
             Select Case Me._App.Database.DBMS
-                Case Enums.eDBMS.MSSQL, Enums.eDBMS.PostgreSQL
+                Case Enums.eDBMS.eSQLServer, Enums.eDBMS.ePostGreSQL
                     frmProgress.CloseProgress()
                     frmProgress = Nothing
             End Select

@@ -91,7 +91,7 @@ Partial Public Class ctlImportBirdBase
             If CheckCheckSum(Dateipfad, "FEHLERFREI") Then
 
                 Select Case _App.Database.DBMS
-                    Case eDBMS.MSSQL_OleDBProvider, eDBMS.MSSQL_SQL_Client
+                    Case eDBMS.eSQLServer, eDBMS.eSQLServer
                         ' Duplicate check by file name alone, against tblImporte rows of type
                         ' Fundmeldung. On SQL Server both sides are upper-cased, so "Abc.sdf"
                         ' matches "ABC.SDF". Other DBMS compare the name as stored. Single quotes
@@ -130,7 +130,7 @@ Partial Public Class ctlImportBirdBase
                 End If
 
                 Select Case _App.Database.DBMS
-                    Case eDBMS.MSSQL_OleDBProvider, eDBMS.MSSQL_SQL_Client
+                    Case eDBMS.eSQLServer, eDBMS.eSQLServer
                         If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", _
                                                    "tblImporte", "ID_Importtyp=" & _
                                                    eImportTypes.Fundmeldung & _
@@ -988,7 +988,7 @@ Partial Public Class ctlImportBirdBase
                     os_SQL.Append("SELECT GUID_Ring FROM tblRinge INNER JOIN tblRingserien ON " & _
                                   "tblRinge.GUID_Ringserie = tblRingserien.GUID_Ringserie WHERE ")
                     Select Case _App.Database.DBMS
-                        Case eDBMS.MSSQL_OleDBProvider, eDBMS.MSSQL_SQL_Client
+                        Case eDBMS.eSQLServer, eDBMS.eSQLServer
                             os_SQL.Append("UPPER(tblRinge.Ringnummer)=UPPER('" & Replace(Ringnummer.Ringnummer, "'", "''") & "') AND " & _
                                    "UPPER(tblRingserien.Zentrale)=UPPER('" & Replace(Ringnummer.Zentrale, "'", "''") & "') AND " & _
                                    "UPPER(tblRingserien.Ringserie)=UPPER('" & _

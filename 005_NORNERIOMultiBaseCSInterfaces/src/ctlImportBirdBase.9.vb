@@ -54,7 +54,7 @@ Partial Public Class ctlImportBirdBase
 
             Dim ID_DB As NORNERIO.Standard.BaseClasses.Enums.eDBMS = _App.Database.DBMS
             Select Case ID_DB
-              Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLCE, NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSSQL
+              Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServerCompact, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                 ' On SQL CE and SQL Server both sides are uppercased so the file number matches
                 ' regardless of case. Single quotes are doubled to keep the literal intact.
                 GUID_Daten = _App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Daten", "tblDatenZusatz", "UPPER(Aktenzeichen) LIKE UPPER('" & Aktenzeichen.Trim.Replace("'", "''") & "')").ToString()

@@ -282,41 +282,41 @@ Public Module mdlImportLogs
                 Dim sRegion As String = Region.Replace("(Deutschland)", "").Trim
                 Select Case sRegion.ToLower
                     Case "Sachsen".Trim.ToLower
-                        Return eBundeslaender.iSachsen
+                        Return eBundeslaender.Sachsen
                     Case "Mecklenburg-Vorpommern".Trim.ToLower, "Mecklenburg Vorpommern".Trim.ToLower
-                        Return eBundeslaender.iMecklenburg_Vorpommern
+                        Return eBundeslaender.Mecklenburg_Vorpommern
                     Case "Sachsen-Anhalt".Trim.ToLower, "Sachsen Anhalt".Trim.ToLower
-                        Return eBundeslaender.iSachsen_Anhalt
+                        Return eBundeslaender.Sachsen_Anhalt
                     Case "Berlin".Trim.ToLower
-                        Return eBundeslaender.iBerlin
+                        Return eBundeslaender.Berlin
                     Case "Thüringen".Trim.ToLower, "Thueringen".Trim.ToLower
-                        Return eBundeslaender.iThüringen
+                        Return eBundeslaender.Thüringen
                     Case "Brandenburg".Trim.ToLower
-                        Return eBundeslaender.iBrandenburg
+                        Return eBundeslaender.Brandenburg
                     Case "Baden-Wuerttemberg".Trim.ToLower, "Baden Wuerttemberg".Trim.ToLower, "Baden-Württemberg".Trim.ToLower, "Baden Württemberg".Trim.ToLower
-                        Return eBundeslaender.iBaden_Württemberg
+                        Return eBundeslaender.Baden_Wuerttemberg
                     Case "Bayern".Trim.ToLower
-                        Return eBundeslaender.iBayern
+                        Return eBundeslaender.Bayern
                     Case "Bremen".Trim.ToLower
-                        Return eBundeslaender.iBremen
+                        Return eBundeslaender.Bremen
                     Case "Hamburg".Trim.ToLower
-                        Return eBundeslaender.iHamburg
+                        Return eBundeslaender.Hamburg
                     Case "Hessen".Trim.ToLower
-                        Return eBundeslaender.iHessen
+                        Return eBundeslaender.Hessen
                     Case "Niedersachsen".Trim.ToLower
-                        Return eBundeslaender.iNiedersachsen
+                        Return eBundeslaender.Niedersachsen
                     Case "Nordrhein Westfalen".Trim.ToLower, "Nordrhein-Westfalen".Trim.ToLower
-                        Return eBundeslaender.iNordrhein_Westfalen
+                        Return eBundeslaender.Nordrhein_Westfalen
                     Case "Rheinland Pfalz".Trim.ToLower, "Rheinland-Pfalz".Trim.ToLower
-                        Return eBundeslaender.iRheinland_Pfalz
+                        Return eBundeslaender.Rheinland_Pfalz
                     Case "Saarland".Trim.ToLower
-                        Return eBundeslaender.iSaarland
+                        Return eBundeslaender.Saarland
                     Case "Schleswig Holstein".Trim.ToLower, "Schleswig-Holstein".Trim.ToLower
-                        Return eBundeslaender.iSchleswig_Holstein
+                        Return eBundeslaender.Schleswig_Holstein
                     Case "Deutschland".Trim.ToLower
-                        Return eBundeslaender.iDeutschland_ganz
+                        Return eBundeslaender.Deutschland
                     Case Else
-                        Return eBundeslaender.iErrorInReadingShp
+                        Return eBundeslaender.None
                 End Select
             End Get
         End Property

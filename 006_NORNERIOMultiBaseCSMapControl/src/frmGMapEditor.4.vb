@@ -96,7 +96,7 @@ Partial Public Class frmGMapEditor
                 _WorkStatus = eWorkStatus.NoWork
                 Return
             End If
-            If _App.NetObjects.Access.CreateDatabase(HandiMapPath, NORNERIO.Standard.BaseClasses.Enums.eDBMS.SDF) = False Then
+            If _App.NetObjects.Access.CreateDatabase(HandiMapPath, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServerCompact) = False Then
                 System.Windows.Forms.MessageBox.Show("Die Ausgabedatei konnte nicht erstellt werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 cmdExportData.Enabled = True
                 cmdImportData.Enabled = True

@@ -62,7 +62,7 @@ Partial Public Class ctlFundpunktanzeige
                 ' Me.Controls holds only the direct children of this control, so tagged controls
                 ' inside containers are not reached here. The tag is compared case-insensitively.
                 For Each tmpControl As Control In Me.Controls
-                    If Not tmpControl.Tag Is Nothing AndAlso clsGlobalFunctions.NZ(tmpControl.Tag.ToString.ToUpper, "") = "NoHome".ToUpper Then
+                    If Not tmpControl.Tag Is Nothing AndAlso NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(tmpControl.Tag.ToString.ToUpper, "") = "NoHome".ToUpper Then
                         tmpControl.Enabled = False
                     End If
                 Next

@@ -371,7 +371,7 @@ Public Class clsBatBaseSettings
             ' before. A non-blank value is passed through FromBase64, so it must have been written
             ' by Store via ToBase64.
             If sTemp.Trim <> "" Then
-                _EMailSMTPPassword = clsGlobalFunctions.FromBase64(sTemp)
+                _EMailSMTPPassword = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.FromBase64(sTemp)
             End If
             _EMailSMTPServer = _App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "EMailSMTPServer", _EMailSMTPServer)
             _EMailSMTPUsername = _App.NetObjects.Registry.Get34uAppSetting(_App.Version.AppTitle, cSection, "EMailSMTPUsername", _EMailSMTPUsername)
@@ -421,7 +421,7 @@ Public Class clsBatBaseSettings
             ' Only a non-blank password is written, encoded with ToBase64 to match the FromBase64
             ' call in LoadData. A blank password leaves the stored key as it was.
             If _EMailSMTPPassword.Trim <> "" Then
-                _App.NetObjects.Registry.Save34uAppSetting(_App.Version.AppTitle, cSection, "EMailSMTPPassword", clsGlobalFunctions.ToBase64(_EMailSMTPPassword))
+                _App.NetObjects.Registry.Save34uAppSetting(_App.Version.AppTitle, cSection, "EMailSMTPPassword", NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.ToBase64(_EMailSMTPPassword))
             End If
             _App.NetObjects.Registry.Save34uAppSetting(_App.Version.AppTitle, cSection, "EMailSMTPServer", _EMailSMTPServer)
             _App.NetObjects.Registry.Save34uAppSetting(_App.Version.AppTitle, cSection, "EMailSMTPUsername", _EMailSMTPUsername)

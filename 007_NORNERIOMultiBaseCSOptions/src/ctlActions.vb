@@ -138,7 +138,7 @@ Public Class ctlActions
       ' An empty stored GUID becomes the formatted empty GUID, so the combo always receives a
       ' GUID-shaped value.
       If g_str.Trim = "" Then
-        g_str = clsGlobalFunctions.FormatGUID_Std(Guid.Empty.ToString)
+        g_str = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.FormatGUID_Std(Guid.Empty.ToString)
       End If
       With cboDefaultBeobachter
         ' Or evaluates both sides, so InCache is queried even when no table is attached yet. The
@@ -168,7 +168,7 @@ Public Class ctlActions
 
       g_str = _ActionSettings.GUID_DefaultBestimmer
       If g_str.Trim = "" Then
-        g_str = clsGlobalFunctions.FormatGUID_Std(Guid.Empty.ToString)
+        g_str = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.FormatGUID_Std(Guid.Empty.ToString)
       End If
       With cboDefaultBestimmer
         ' Bestimmer picks from the same Beobachter dataset as cboDefaultBeobachter.
@@ -192,7 +192,7 @@ Public Class ctlActions
 
       g_str = _ActionSettings.GUID_DefaultHerkunft
       If g_str.Trim = "" Then
-        g_str = clsGlobalFunctions.FormatGUID_Std(Guid.Empty.ToString)
+        g_str = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.FormatGUID_Std(Guid.Empty.ToString)
       End If
       With cboDefaultHerkunft
         If .DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Fund) = False Then

@@ -56,13 +56,13 @@ Public Class ctlDBUser
         If _App.Database.OLEDBConnection Is Nothing Then Return False
         Select Case _App.Database.DBMS
           Case eDBMS.PostgreSQL
-            OB = clsGlobalFunctions.FormatDate(dt2, _App.Database.OLEDBConnection, False, False)
+            OB = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.FormatDate(dt2, _App.Database.OLEDBConnection, False, False)
             SQL = "SELECT UserName AS Benutzername, LoginName AS Anmeldename, ComputerName AS Computername, LoginTime AS Anmeldezeit FROM tblProtokoll " &
                   "WHERE (Datum > " & OB & ")"
           Case eDBMS.Oracle
             'Schemaname auslesen(SYSTEM)
             SCHEMA = _App.NetObjects.Access.GetSchemaName(_App.Database.OLEDBConnection, "", Nothing)
-            OB = clsGlobalFunctions.FormatDate(dt2, _App.Database.OLEDBConnection, False, False)
+            OB = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.FormatDate(dt2, _App.Database.OLEDBConnection, False, False)
             ' Oracle qualifies the table with the schema read from the connection and parses Datum
             ' as text in 'yyyy-mm-dd hh24:mi:ss' format.
             SQL = "SELECT UserName AS Benutzername, LoginName AS Anmeldename, ComputerName AS Computername, LoginTime AS Anmeldezeit FROM " & SCHEMA & ".tblProtokoll " &
@@ -73,7 +73,7 @@ Public Class ctlDBUser
             DataGridView.Visible = False
             Return False
           Case Else
-            OB = clsGlobalFunctions.FormatDate(dt2, _App.Database.OLEDBConnection, False, False)
+            OB = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.FormatDate(dt2, _App.Database.OLEDBConnection, False, False)
             SQL = "SELECT UserName AS Benutzername, LoginName AS Anmeldename, ComputerName AS Computername, LoginTime AS Anmeldezeit FROM tblProtokoll " &
                   "WHERE (Datum > " & OB & ")"
         End Select
@@ -93,7 +93,7 @@ Public Class ctlDBUser
         Dim BL As New clsDataBaseLicense("MultiBaseCS", 400)
         If BL.Connection Is Nothing Then Return False
 
-        OB = clsGlobalFunctions.FormatDate(dt2, BL.Connection, False, False)
+        OB = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.FormatDate(dt2, BL.Connection, False, False)
         SQL = "SELECT UserName AS Benutzername, SessionStart AS Anmeldezeit, DataBaseName AS Datenbank FROM tblSession " &
               "WHERE (SessionStart > " & OB & ")"
         ' The licence query uses timeout 0 and no transaction, unlike the normal path, which uses

@@ -46,11 +46,11 @@ Public Class ctlMapExport
             txtLogoPosition.Value = PositionToText(_MapExportProperties.Logo_Position)
             txtTextPosition.Value = PositionToText(_MapExportProperties.Beschriftung_Position)
 
-            sText = clsGlobalFunctions.GetStringFromFont(_MapExportProperties.Beschriftung_Schriftart)
+            sText = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.GetStringFromFont(_MapExportProperties.Beschriftung_Schriftart)
             ' The box shows the font string without its "Font:" label.
             txtTextFont.Value = sText.Replace("Font:", "").Trim
 
-            sText = clsGlobalFunctions.GetStringFromFont(_MapExportProperties.Legende_Schriftart)
+            sText = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.GetStringFromFont(_MapExportProperties.Legende_Schriftart)
             txtLegendeFont.Value = sText.Replace("Font:", "").Trim
 
             txtTextText.Value = _MapExportProperties.Beschriftung_Standard

@@ -62,12 +62,12 @@ Partial Class Anzahl
         txtAnzahlMax.AutoCompleteMode = AutoCompleteMode.None
         txtAnzahlMax.AutoSizeMode = AutoSizeMode.GrowAndShrink
         txtAnzahlMax.BackGroundColor = Color.Empty
-        txtAnzahlMax.ButtonImage = Standard.Controls.Eingabe.eButtonImage.nichts
+        txtAnzahlMax.ButtonImage = Standard.Controls.Eingabe.eButtonImage.Standard
         txtAnzahlMax.ButtonImageUser = Nothing
         txtAnzahlMax.ButtonTabStop = False
         txtAnzahlMax.ButtonToolTip = ""
         txtAnzahlMax.CharacterCasing = CharacterCasing.Normal
-        txtAnzahlMax.CheckListItemsMode = Standard.Controls.Eingabe.eCheckListItemsMode.Merkmal
+        txtAnzahlMax.CheckListItemsMode = Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         txtAnzahlMax.ContextMenuInt = Nothing
         txtAnzahlMax.DisplayMember = ""
         txtAnzahlMax.DisplayText = ""
@@ -111,7 +111,7 @@ Partial Class Anzahl
         txtAnzahlMax.TextColor = Color.Black
         txtAnzahlMax.TextReadOnlyBackColor = Color.FromArgb(CByte(248), CByte(248), CByte(248))
         txtAnzahlMax.TextReadOnlyColor = Color.Black
-        txtAnzahlMax.Type = Standard.Controls.Eingabe.eType.Text
+        txtAnzahlMax.Type = Standard.Controls.Eingabe.eType.Textbox
         txtAnzahlMax.Value = ""
         txtAnzahlMax.ValueMember = ""
         ' 
@@ -121,12 +121,12 @@ Partial Class Anzahl
         txtAnzahlMin.AutoCompleteMode = AutoCompleteMode.None
         txtAnzahlMin.AutoSizeMode = AutoSizeMode.GrowAndShrink
         txtAnzahlMin.BackGroundColor = Color.Empty
-        txtAnzahlMin.ButtonImage = Standard.Controls.Eingabe.eButtonImage.nichts
+        txtAnzahlMin.ButtonImage = Standard.Controls.Eingabe.eButtonImage.Standard
         txtAnzahlMin.ButtonImageUser = Nothing
         txtAnzahlMin.ButtonTabStop = False
         txtAnzahlMin.ButtonToolTip = ""
         txtAnzahlMin.CharacterCasing = CharacterCasing.Normal
-        txtAnzahlMin.CheckListItemsMode = Standard.Controls.Eingabe.eCheckListItemsMode.Merkmal
+        txtAnzahlMin.CheckListItemsMode = Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         txtAnzahlMin.ContextMenuInt = Nothing
         txtAnzahlMin.DisplayMember = ""
         txtAnzahlMin.DisplayText = ""
@@ -170,7 +170,7 @@ Partial Class Anzahl
         txtAnzahlMin.TextColor = Color.Black
         txtAnzahlMin.TextReadOnlyBackColor = Color.FromArgb(CByte(248), CByte(248), CByte(248))
         txtAnzahlMin.TextReadOnlyColor = Color.Black
-        txtAnzahlMin.Type = Standard.Controls.Eingabe.eType.Text
+        txtAnzahlMin.Type = Standard.Controls.Eingabe.eType.Textbox
         txtAnzahlMin.Value = ""
         txtAnzahlMin.ValueMember = ""
         ' 

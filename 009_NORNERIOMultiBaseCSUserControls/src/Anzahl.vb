@@ -12,7 +12,7 @@ Public Class Anzahl
 
 
 #Region "Property"
-    Private _ID_GenauigkeitAnzahl As clsEnums.eGenauigkeit_Anzahl = clsEnums.eGenauigkeit_Anzahl.leer
+    Private _ID_GenauigkeitAnzahl As clsEnums.eGenauigkeit_Anzahl = clsEnums.eGenauigkeit_Anzahl.Keine_Angaben
     Private _TextBackColor As System.Drawing.Color
     Private _TextActiveBackColor As System.Drawing.Color
     Private _TextBorderColor As System.Drawing.Color? = Nothing
@@ -95,7 +95,7 @@ Public Class Anzahl
     ''' </summary>
     Public Property AnzahlMin As Integer?
         Get
-            If clsGlobalFunctions.IsNumber(txtAnzahlMin.Value) Then
+            If BaseClasses.clsGlobalFunctions.IsNumber(txtAnzahlMin.Value) Then
                 Return CInt(txtAnzahlMin.Value)
             Else
                 Return Nothing
@@ -113,7 +113,7 @@ Public Class Anzahl
 
     Public Property AnzahlMax As Integer?
         Get
-            If clsGlobalFunctions.IsNumber(txtAnzahlMax.Value) Then
+            If BaseClasses.clsGlobalFunctions.IsNumber(txtAnzahlMax.Value) Then
                 Return CInt(txtAnzahlMax.Value)
             Else
                 Return Nothing

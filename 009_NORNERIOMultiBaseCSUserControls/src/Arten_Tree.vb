@@ -144,7 +144,7 @@ Public Class Arten_Tree
         ' Menutag von Sender abrufen
         Dim dsender As Windows.Forms.ToolStripMenuItem = TryCast(sender, ToolStripMenuItem)
         If dsender IsNot Nothing Then
-            If IsNumber(dsender.Tag) Then MenuTag = CInt(dsender.Tag)
+            If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(dsender.Tag) Then MenuTag = CInt(dsender.Tag)
         End If
 
         ' A sender that is not a menu item, or a Tag that is not numeric, leaves MenuTag at 0 and

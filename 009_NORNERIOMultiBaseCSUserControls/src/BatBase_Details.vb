@@ -52,7 +52,7 @@ Public Class BatBase_Details
         Get
             ' A missing or non-numeric value counts as shown, so both panels are visible on first
             ' use.
-            If IsNumber(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "IsShowMap", "1")) = False Then Return True
+            If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "IsShowMap", "1")) = False Then Return True
             Return CBool(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "IsShowMap", "1"))
         End Get
         Set(ByVal value As Boolean)
@@ -66,7 +66,7 @@ Public Class BatBase_Details
     End Property
     Public Property IsShowErrors As Boolean
         Get
-            If IsNumber(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "IsShowErrors", "1")) = False Then Return True
+            If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "IsShowErrors", "1")) = False Then Return True
             Return CBool(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "IsShowErrors", "1"))
         End Get
         Set(ByVal value As Boolean)

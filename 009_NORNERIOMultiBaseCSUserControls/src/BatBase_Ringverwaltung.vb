@@ -311,7 +311,7 @@ Public Class BatBase_Ringverwaltung
 
         Try
             ColumnsWidth = _Registry.Get34uFormSetting(Me.Application.Version.AppTitle, cRegistryName, "ColumnsWidth", "")
-            ColumnsWidth_Hash = clsGlobalFunctions.StringToHashTable(ColumnsWidth)
+            ColumnsWidth_Hash = BaseClasses.clsGlobalFunctions.StringToHashTable(ColumnsWidth)
             For Each ColName In ColumnsWidth_Hash.Keys
                 ' Widths are applied through all columns, not only visible ones. Stored names with
                 ' no matching column are ignored, and a non-numeric width ends the loop through
@@ -479,7 +479,7 @@ Public Class BatBase_Ringverwaltung
                 Case GridResizeCellsReason.Resizing, GridResizeCellsReason.SmartSizing
                 Case Else
                     Dim ColumnsWidth As String = _Registry.Get34uFormSetting(Me.Application.Version.AppTitle, cRegistryName, "ColumnsWidth", "")
-                    Dim ColumnsWidth_Hash As Collections.Hashtable = clsGlobalFunctions.StringToHashTable(ColumnsWidth)
+                    Dim ColumnsWidth_Hash As Collections.Hashtable = BaseClasses.clsGlobalFunctions.StringToHashTable(ColumnsWidth)
 
                     'Visible Columns => Columns
                     TableModelIndex2TableIndex(0, left, Me.GridGroupingControl)
@@ -499,7 +499,7 @@ Public Class BatBase_Ringverwaltung
                         If ColumnsWidth_Hash.ContainsKey(FieldName) Then ColumnsWidth_Hash.Remove(FieldName)
                         ColumnsWidth_Hash.Add(FieldName, Width)
                     Next
-                    ColumnsWidth = clsGlobalFunctions.HashtableToString(ColumnsWidth_Hash)
+                    ColumnsWidth = BaseClasses.clsGlobalFunctions.HashtableToString(ColumnsWidth_Hash)
                     _Registry.Save34uFormSetting(Me.Application.Version.AppTitle, cRegistryName, "ColumnsWidth", ColumnsWidth)
             End Select
 

@@ -517,7 +517,7 @@ Partial Public Class Beobachtung
         If _Beobachtung Is Nothing Then Exit Sub
         If Not CanEditBeobachtung AndAlso Not Force Then Exit Sub
 
-        If Not clsGlobalFunctions.GUID_Equal(GUID_Ort, New_GUID_Ort) Then flagSet = True
+        If Not BaseClasses.clsGlobalFunctions.GUID_Equal(GUID_Ort, New_GUID_Ort) Then flagSet = True
         If Flag_Basisort <> New_Flag_Basisort Then flagSet = True
 
         If Not flagSet And Not Force Then
@@ -534,12 +534,12 @@ Partial Public Class Beobachtung
 
         ' The new values are stored before the location is loaded. Everything below works with the
         ' new link.
-        _GUID_Ort = clsGlobalFunctions.FormatGUID_Std(New_GUID_Ort)
+        _GUID_Ort = BaseClasses.clsGlobalFunctions.FormatGUID_Std(New_GUID_Ort)
         _Flag_Basisort = New_Flag_Basisort
 
         ' An empty GUID unlinks the location. Only the synonym/number field is cleared, and
         ' coordinates, name and the other fields keep their values.
-        If clsGlobalFunctions.GUID_Empty(GUID_Ort) = True Then
+        If BaseClasses.clsGlobalFunctions.GUID_Empty(GUID_Ort) = True Then
 
             txtSynonymeNummer.Value = ""
             RefreshEnabled()

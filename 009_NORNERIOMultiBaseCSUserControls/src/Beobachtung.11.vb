@@ -30,7 +30,7 @@ Partial Public Class Beobachtung
         ' Geographic item info is hidden for Access OLEDB and PostgreSQL databases and shown
         ' for every other DBMS.
         Select Case _App.Database.DBMS
-            Case eDBMS.AccessOLEDB, eDBMS.PostgreSQL
+            Case eDBMS.AccessOLEDB, eDBMS.ePostGreSQL
                 cmdInfoGeographicItems.Visible = False
             Case Else
                 cmdInfoGeographicItems.Visible = True

@@ -69,12 +69,12 @@ Partial Class Beobachtung
         Me.txtDetails.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtDetails.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtDetails.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtDetails.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ListArrow
+        Me.txtDetails.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtDetails.ButtonImageUser = Nothing
         Me.txtDetails.ButtonTabStop = False
         Me.txtDetails.ButtonToolTip = ""
         Me.txtDetails.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtDetails.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.AdjustItems
+        Me.txtDetails.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.tlpArt.SetColumnSpan(Me.txtDetails, 2)
         Me.txtDetails.ContextMenuInt = Nothing
         Me.txtDetails.DisplayMember = ""
@@ -124,7 +124,7 @@ Partial Class Beobachtung
         Me.txtDetails.TextColor = System.Drawing.Color.Black
         Me.txtDetails.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtDetails.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtDetails.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text_einzeilig
+        Me.txtDetails.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtDetails.Value = ""
         Me.txtDetails.ValueMember = ""
         '
@@ -136,12 +136,12 @@ Partial Class Beobachtung
         Me.txtAnzahlWeiblich.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahlWeiblich.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahlWeiblich.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahlWeiblich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ListArrow
+        Me.txtAnzahlWeiblich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahlWeiblich.ButtonImageUser = Nothing
         Me.txtAnzahlWeiblich.ButtonTabStop = False
         Me.txtAnzahlWeiblich.ButtonToolTip = ""
         Me.txtAnzahlWeiblich.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahlWeiblich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.AdjustItems
+        Me.txtAnzahlWeiblich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtAnzahlWeiblich.ContextMenuInt = Nothing
         Me.txtAnzahlWeiblich.DisplayMember = ""
         Me.txtAnzahlWeiblich.DisplayText = ""
@@ -190,7 +190,7 @@ Partial Class Beobachtung
         Me.txtAnzahlWeiblich.TextColor = System.Drawing.Color.Black
         Me.txtAnzahlWeiblich.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahlWeiblich.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahlWeiblich.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text_einzeilig
+        Me.txtAnzahlWeiblich.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahlWeiblich.Value = ""
         Me.txtAnzahlWeiblich.ValueMember = ""
         '
@@ -202,12 +202,12 @@ Partial Class Beobachtung
         Me.txtAnzahlMaennlich.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahlMaennlich.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahlMaennlich.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahlMaennlich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ListArrow
+        Me.txtAnzahlMaennlich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahlMaennlich.ButtonImageUser = Nothing
         Me.txtAnzahlMaennlich.ButtonTabStop = False
         Me.txtAnzahlMaennlich.ButtonToolTip = ""
         Me.txtAnzahlMaennlich.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahlMaennlich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.AdjustItems
+        Me.txtAnzahlMaennlich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtAnzahlMaennlich.ContextMenuInt = Nothing
         Me.txtAnzahlMaennlich.DisplayMember = ""
         Me.txtAnzahlMaennlich.DisplayText = ""
@@ -256,7 +256,7 @@ Partial Class Beobachtung
         Me.txtAnzahlMaennlich.TextColor = System.Drawing.Color.Black
         Me.txtAnzahlMaennlich.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahlMaennlich.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahlMaennlich.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text_einzeilig
+        Me.txtAnzahlMaennlich.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahlMaennlich.Value = ""
         Me.txtAnzahlMaennlich.ValueMember = ""
         '

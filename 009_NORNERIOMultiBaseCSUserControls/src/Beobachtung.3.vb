@@ -127,7 +127,7 @@ Partial Public Class Beobachtung
             Return _App.Optionen
         End Get
     End Property
-    Public ReadOnly Property Functions() As clsFunctions
+    Public ReadOnly Property Functions() As BaseClasses.clsFunctions
         Get
             Return _App.NetObjects.Functions
         End Get

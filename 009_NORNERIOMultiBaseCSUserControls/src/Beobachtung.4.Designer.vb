@@ -18,12 +18,12 @@ Partial Class Beobachtung
     Me.txtSynonymeNummer.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
     Me.txtSynonymeNummer.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
     Me.txtSynonymeNummer.BackGroundColor = System.Drawing.Color.Empty
-    Me.txtSynonymeNummer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.none
+    Me.txtSynonymeNummer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
     Me.txtSynonymeNummer.ButtonImageUser = Nothing
     Me.txtSynonymeNummer.ButtonTabStop = False
     Me.txtSynonymeNummer.ButtonToolTip = ""
     Me.txtSynonymeNummer.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.txtSynonymeNummer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckForMatchingText
+    Me.txtSynonymeNummer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
     Me.tlpOrt.SetColumnSpan(Me.txtSynonymeNummer, 3)
     Me.txtSynonymeNummer.ContextMenuInt = Nothing
     Me.txtSynonymeNummer.DisplayMember = ""
@@ -74,7 +74,7 @@ Partial Class Beobachtung
     Me.txtSynonymeNummer.TextColor = System.Drawing.Color.Black
     Me.txtSynonymeNummer.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtSynonymeNummer.TextReadOnlyColor = System.Drawing.Color.Black
-    Me.txtSynonymeNummer.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+    Me.txtSynonymeNummer.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
     Me.txtSynonymeNummer.Value = ""
     Me.txtSynonymeNummer.ValueMember = ""
     '
@@ -95,12 +95,12 @@ Partial Class Beobachtung
     Me.txtShapeInfo.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
     Me.txtShapeInfo.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
     Me.txtShapeInfo.BackGroundColor = System.Drawing.Color.Empty
-    Me.txtShapeInfo.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.none
+    Me.txtShapeInfo.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
     Me.txtShapeInfo.ButtonImageUser = Nothing
     Me.txtShapeInfo.ButtonTabStop = False
     Me.txtShapeInfo.ButtonToolTip = ""
     Me.txtShapeInfo.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.txtShapeInfo.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckForMatchingText
+    Me.txtShapeInfo.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
     Me.txtShapeInfo.ContextMenuInt = Nothing
     Me.txtShapeInfo.DisplayMember = ""
     Me.txtShapeInfo.DisplayText = ""
@@ -150,7 +150,7 @@ Partial Class Beobachtung
     Me.txtShapeInfo.TextColor = System.Drawing.Color.Black
     Me.txtShapeInfo.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtShapeInfo.TextReadOnlyColor = System.Drawing.Color.Black
-    Me.txtShapeInfo.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+    Me.txtShapeInfo.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
     Me.txtShapeInfo.Value = ""
     Me.txtShapeInfo.ValueMember = ""
     '
@@ -171,12 +171,12 @@ Partial Class Beobachtung
     Me.txtLAEA.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
     Me.txtLAEA.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
     Me.txtLAEA.BackGroundColor = System.Drawing.Color.Empty
-    Me.txtLAEA.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.none
+    Me.txtLAEA.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
     Me.txtLAEA.ButtonImageUser = Nothing
     Me.txtLAEA.ButtonTabStop = False
     Me.txtLAEA.ButtonToolTip = ""
     Me.txtLAEA.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.txtLAEA.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckForMatchingText
+    Me.txtLAEA.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
     Me.txtLAEA.ContextMenuInt = Nothing
     Me.txtLAEA.DisplayMember = ""
     Me.txtLAEA.DisplayText = ""
@@ -226,7 +226,7 @@ Partial Class Beobachtung
     Me.txtLAEA.TextColor = System.Drawing.Color.Black
     Me.txtLAEA.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtLAEA.TextReadOnlyColor = System.Drawing.Color.Black
-    Me.txtLAEA.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+    Me.txtLAEA.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
     Me.txtLAEA.Value = ""
     Me.txtLAEA.ValueMember = ""
     '
@@ -238,12 +238,12 @@ Partial Class Beobachtung
     Me.txtMTB.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
     Me.txtMTB.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
     Me.txtMTB.BackGroundColor = System.Drawing.Color.Empty
-    Me.txtMTB.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.none
+    Me.txtMTB.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
     Me.txtMTB.ButtonImageUser = Nothing
     Me.txtMTB.ButtonTabStop = False
     Me.txtMTB.ButtonToolTip = ""
     Me.txtMTB.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.txtMTB.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckForMatchingText
+    Me.txtMTB.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
     Me.txtMTB.ContextMenuInt = Nothing
     Me.txtMTB.DisplayMember = ""
     Me.txtMTB.DisplayText = ""
@@ -293,7 +293,7 @@ Partial Class Beobachtung
     Me.txtMTB.TextColor = System.Drawing.Color.Black
     Me.txtMTB.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtMTB.TextReadOnlyColor = System.Drawing.Color.Black
-    Me.txtMTB.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+    Me.txtMTB.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
     Me.txtMTB.Value = ""
     Me.txtMTB.ValueMember = ""
     '
@@ -305,12 +305,12 @@ Partial Class Beobachtung
     Me.txtY.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
     Me.txtY.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
     Me.txtY.BackGroundColor = System.Drawing.Color.Empty
-    Me.txtY.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.none
+    Me.txtY.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
     Me.txtY.ButtonImageUser = Nothing
     Me.txtY.ButtonTabStop = False
     Me.txtY.ButtonToolTip = ""
     Me.txtY.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.txtY.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckForMatchingText
+    Me.txtY.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
     Me.txtY.ContextMenuInt = Nothing
     Me.txtY.DisplayMember = ""
     Me.txtY.DisplayText = ""
@@ -360,7 +360,7 @@ Partial Class Beobachtung
     Me.txtY.TextColor = System.Drawing.Color.Black
     Me.txtY.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtY.TextReadOnlyColor = System.Drawing.Color.Black
-    Me.txtY.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+    Me.txtY.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
     Me.txtY.Value = ""
     Me.txtY.ValueMember = ""
     '
@@ -372,12 +372,12 @@ Partial Class Beobachtung
     Me.txtX.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
     Me.txtX.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
     Me.txtX.BackGroundColor = System.Drawing.Color.Empty
-    Me.txtX.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.none
+    Me.txtX.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
     Me.txtX.ButtonImageUser = Nothing
     Me.txtX.ButtonTabStop = False
     Me.txtX.ButtonToolTip = ""
     Me.txtX.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.txtX.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckForMatchingText
+    Me.txtX.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
     Me.txtX.ContextMenuInt = Nothing
     Me.txtX.DisplayMember = ""
     Me.txtX.DisplayText = ""
@@ -427,7 +427,7 @@ Partial Class Beobachtung
     Me.txtX.TextColor = System.Drawing.Color.Black
     Me.txtX.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtX.TextReadOnlyColor = System.Drawing.Color.Black
-    Me.txtX.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+    Me.txtX.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
     Me.txtX.Value = ""
     Me.txtX.ValueMember = ""
     '
@@ -439,12 +439,12 @@ Partial Class Beobachtung
     Me.txtOrtsbezeichnung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
     Me.txtOrtsbezeichnung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
     Me.txtOrtsbezeichnung.BackGroundColor = System.Drawing.Color.Empty
-    Me.txtOrtsbezeichnung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.none
+    Me.txtOrtsbezeichnung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
     Me.txtOrtsbezeichnung.ButtonImageUser = Nothing
     Me.txtOrtsbezeichnung.ButtonTabStop = False
     Me.txtOrtsbezeichnung.ButtonToolTip = "Fundort suchen..."
     Me.txtOrtsbezeichnung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.txtOrtsbezeichnung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckForMatchingText
+    Me.txtOrtsbezeichnung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
     Me.tlpOrt.SetColumnSpan(Me.txtOrtsbezeichnung, 3)
     Me.txtOrtsbezeichnung.ContextMenuInt = Nothing
     Me.txtOrtsbezeichnung.DisplayMember = ""
@@ -494,7 +494,7 @@ Partial Class Beobachtung
     Me.txtOrtsbezeichnung.TextColor = System.Drawing.Color.Black
     Me.txtOrtsbezeichnung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtOrtsbezeichnung.TextReadOnlyColor = System.Drawing.Color.Gray
-    Me.txtOrtsbezeichnung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+    Me.txtOrtsbezeichnung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
     Me.txtOrtsbezeichnung.Value = ""
     Me.txtOrtsbezeichnung.ValueMember = ""
     '
@@ -506,12 +506,12 @@ Partial Class Beobachtung
     Me.txtHoehe.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
     Me.txtHoehe.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
     Me.txtHoehe.BackGroundColor = System.Drawing.Color.Empty
-    Me.txtHoehe.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.none
+    Me.txtHoehe.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
     Me.txtHoehe.ButtonImageUser = Nothing
     Me.txtHoehe.ButtonTabStop = False
     Me.txtHoehe.ButtonToolTip = "Höhe ermitteln..."
     Me.txtHoehe.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.txtHoehe.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckForMatchingText
+    Me.txtHoehe.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
     Me.tlpOrt.SetColumnSpan(Me.txtHoehe, 3)
     Me.txtHoehe.ContextMenuInt = Nothing
     Me.txtHoehe.DisplayMember = ""
@@ -561,7 +561,7 @@ Partial Class Beobachtung
     Me.txtHoehe.TextColor = System.Drawing.Color.Black
     Me.txtHoehe.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtHoehe.TextReadOnlyColor = System.Drawing.Color.Gray
-    Me.txtHoehe.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+    Me.txtHoehe.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
     Me.txtHoehe.Value = ""
     Me.txtHoehe.ValueMember = ""
     '

@@ -57,7 +57,7 @@ Partial Public Class Beobachtung
 					.Type = FilterTextBox.eType.Text
 					.OwnerForm = Me.ParentForm
 
-					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Personen, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.None, "", ""),
+					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Personen, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
 																 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Personen),
 																 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Personen),
 																 listDisplayMember)
@@ -111,7 +111,7 @@ Partial Public Class Beobachtung
 					.Type = FilterTextBox.eType.Text
 					.OwnerForm = Me.ParentForm
 
-					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Personen, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.None, "", ""),
+					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Personen, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
 																 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Personen),
 																 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Personen),
 																 listDisplayMember)
@@ -159,7 +159,7 @@ Partial Public Class Beobachtung
 					.Type = FilterTextBox.eType.Text
 					.OwnerForm = Me.ParentForm
 
-					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Datumsgenauigkeit, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.None, "", ""),
+					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Datumsgenauigkeit, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
 																 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Datumsgenauigkeit),
 																 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Datumsgenauigkeit),
 																 listDisplayMember)
@@ -204,7 +204,7 @@ Partial Public Class Beobachtung
 					.Type = FilterTextBox.eType.Text
 					.OwnerForm = Me.ParentForm
 
-					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Sammlung, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.None, "", ""),
+					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Sammlung, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
 																 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Sammlung),
 																 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Sammlung),
 																 listDisplayMember)
@@ -250,7 +250,7 @@ Partial Public Class Beobachtung
 					If Me.Beobachtung_IsNew = False Then
 						' Compares the record's creator with the signed-in user. Only records of
 						' other users get the filter in Single mode.
-						If clsGlobalFunctions.GUID_Equal(_Beobachtung.GUID_User, _App.User.GUID_User) = False Then
+						If BaseClasses.clsGlobalFunctions.GUID_Equal(_Beobachtung.GUID_User, _App.User.GUID_User) = False Then
 							Herkunft_Filter = _App.User.Herkunft_GUID_Herkunft_ComboxDataset_Filter
 						End If
 					End If
@@ -284,7 +284,7 @@ Partial Public Class Beobachtung
 					.OwnerForm = Me.ParentForm
 
 					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Herkunft, True, _Beobachtung.ID_Kategorie,
-																																		clsEnums.eAddInType.None, Herkunft_Filter, ""),
+																																		clsEnums.eAddInType.Unbekannt, Herkunft_Filter, ""),
 																 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Herkunft),
 																 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Herkunft),
 																 listDisplayMember)
@@ -334,7 +334,7 @@ Partial Public Class Beobachtung
 					.Type = FilterTextBox.eType.Memo
 					.OwnerForm = Me.ParentForm
 
-					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Quellen, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.None, "", ""),
+					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Quellen, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
 																 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Quellen),
 																 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Quellen),
 																 listDisplayMember)
@@ -375,7 +375,7 @@ Partial Public Class Beobachtung
 					.Type = FilterTextBox.eType.Text
 					.OwnerForm = Me.ParentForm
 
-					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.CSV_Sync, False, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.None, "", ""),
+					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.CSV_Sync, False, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
 																 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.CSV_Sync),
 																 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.CSV_Sync),
 																 listDisplayMember)
@@ -404,7 +404,7 @@ Partial Public Class Beobachtung
 					.Type = FilterTextBox.eType.Text
 					.OwnerForm = Me.ParentForm
 
-					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Infosperre, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.None, "", ""),
+					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Infosperre, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
 																 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Infosperre),
 																 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Infosperre),
 																 listDisplayMember)
@@ -440,7 +440,7 @@ Partial Public Class Beobachtung
 					.Type = FilterTextBox.eType.Text
 					.OwnerForm = Me.ParentForm
 
-					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Verwendung, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.None, "", ""),
+					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Verwendung, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
 																 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Verwendung),
 																 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Verwendung),
 																 listDisplayMember)
@@ -476,7 +476,7 @@ Partial Public Class Beobachtung
 					.Type = FilterTextBox.eType.Text
 					.OwnerForm = Me.ParentForm
 
-					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Delete_Ok, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.None, "", ""),
+					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Delete_Ok, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
 																 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Delete_Ok),
 																 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Delete_Ok),
 																 listDisplayMember)
@@ -520,7 +520,7 @@ Partial Public Class Beobachtung
 					.Type = FilterTextBox.eType.Memo
 					.OwnerForm = Me.ParentForm
 
-					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Regions, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.None, "", ""),
+					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Regions, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
 																				 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Regions),
 																				 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Regions),
 																				 listDisplayMember)
@@ -561,7 +561,7 @@ Partial Public Class Beobachtung
 					.Type = FilterTextBox.eType.Text
 					.OwnerForm = Me.ParentForm
 
-					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Biotop, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.None, "", ""),
+					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Biotop, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
 																				 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Biotop),
 																				 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Biotop),
 																				 listDisplayMember)
@@ -610,7 +610,7 @@ Partial Public Class Beobachtung
 					.Type = FilterTextBox.eType.Text
 					.OwnerForm = Me.ParentForm
 
-					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.NachweisTyp, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.None, "", ""),
+					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.NachweisTyp, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
 																				 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.NachweisTyp),
 																				 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.NachweisTyp),
 																				 listDisplayMember)
@@ -723,7 +723,7 @@ Partial Public Class Beobachtung
 					.Type = FilterTextBox.eType.Text
 					.OwnerForm = Me.ParentForm
 
-					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Verhalten, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.None, "", ""),
+					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Verhalten, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
 																				 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Verhalten),
 																				 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Verhalten),
 																				 listDisplayMember)
@@ -766,7 +766,7 @@ Partial Public Class Beobachtung
 					.Type = FilterTextBox.eType.Text
 					.OwnerForm = Me.ParentForm
 
-					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Qualitaet, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.None, "", ""),
+					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Qualitaet, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
 																				 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Qualitaet),
 																				 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Qualitaet),
 																				 listDisplayMember)
@@ -815,7 +815,7 @@ Partial Public Class Beobachtung
 					.Type = FilterTextBox.eType.Text
 					.OwnerForm = Me.ParentForm
 
-					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Reproduktion, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.None, "", ""),
+					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Reproduktion, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
 																				 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Reproduktion),
 																				 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Reproduktion),
 																				 listDisplayMember)
@@ -859,7 +859,7 @@ Partial Public Class Beobachtung
 					.Type = FilterTextBox.eType.Text
 					.OwnerForm = Me.ParentForm
 
-					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Substrat, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.None, "", ""),
+					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Substrat, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
 																				 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Substrat),
 																				 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Substrat),
 																				 listDisplayMember)
@@ -903,7 +903,7 @@ Partial Public Class Beobachtung
 					.Type = FilterTextBox.eType.Text
 					.OwnerForm = Me.ParentForm
 
-					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.SubstratZustand, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.None, "", ""),
+					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.SubstratZustand, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
 																				 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.SubstratZustand),
 																				 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.SubstratZustand),
 																				 listDisplayMember)
@@ -945,7 +945,7 @@ Partial Public Class Beobachtung
 					.Type = FilterTextBox.eType.Text
 					.OwnerForm = Me.ParentForm
 
-					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Deckungsbereich, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.None, "", ""),
+					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Deckungsbereich, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
 																				 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Deckungsbereich),
 																				 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Deckungsbereich),
 																				 listDisplayMember)
@@ -989,7 +989,7 @@ Partial Public Class Beobachtung
 					.Type = FilterTextBox.eType.Text
 					.OwnerForm = Me.ParentForm
 
-					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Traegerbaum, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.None, "", ""),
+					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Traegerbaum, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
 																				 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Traegerbaum),
 																				 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Traegerbaum),
 																				 listDisplayMember)
@@ -1029,7 +1029,7 @@ Partial Public Class Beobachtung
 					.Type = FilterTextBox.eType.Text
 					.OwnerForm = Me.ParentForm
 
-					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Quartier, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.None, "", ""),
+					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Quartier, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
 																				 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Quartier),
 																				 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Quartier),
 																				 listDisplayMember)
@@ -1079,7 +1079,7 @@ Partial Public Class Beobachtung
 
 					' Built with Nothing in place of the record's category, so this list does not
 					' follow the category and needs no Tag check.
-					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitAnzahl, True, Nothing, clsEnums.eAddInType.None, "", ""),
+					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitAnzahl, True, Nothing, clsEnums.eAddInType.Unbekannt, "", ""),
 																				 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitAnzahl),
 																				 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitAnzahl),
 																				 listDisplayMember)
@@ -1126,7 +1126,7 @@ Partial Public Class Beobachtung
 					.Type = FilterTextBox.eType.Text
 					.OwnerForm = Me.ParentForm
 
-					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Einheit, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.None, "", ""),
+					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Einheit, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
 																				 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Einheit),
 																				 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Einheit),
 																				 listDisplayMember)
@@ -1177,7 +1177,7 @@ Partial Public Class Beobachtung
 					.OwnerForm = Me.ParentForm
 
 					' Like count accuracy, this list is requested without the record's category.
-					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.NachweisMass, True, Nothing, clsEnums.eAddInType.None, "", ""),
+					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.NachweisMass, True, Nothing, clsEnums.eAddInType.Unbekannt, "", ""),
 																				 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.NachweisMass),
 																				 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.NachweisMass),
 																				 listDisplayMember)

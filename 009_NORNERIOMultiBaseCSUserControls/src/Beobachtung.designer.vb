@@ -374,12 +374,12 @@ Partial Class Beobachtung
         Me.txtLiteratur.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtLiteratur.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtLiteratur.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtLiteratur.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Empty
+        Me.txtLiteratur.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtLiteratur.ButtonImageUser = Nothing
         Me.txtLiteratur.ButtonTabStop = False
         Me.txtLiteratur.ButtonToolTip = "Literatur bearbeiten..."
         Me.txtLiteratur.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtLiteratur.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.GroupBox
+        Me.txtLiteratur.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.tlpAllgemein.SetColumnSpan(Me.txtLiteratur, 3)
         Me.txtLiteratur.ContextMenuInt = Nothing
         Me.txtLiteratur.DisplayMember = ""
@@ -429,7 +429,7 @@ Partial Class Beobachtung
         Me.txtLiteratur.TextColor = System.Drawing.Color.Black
         Me.txtLiteratur.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtLiteratur.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtLiteratur.Type = NORNERIO.Standard.Controls.Eingabe.eType.VarChar
+        Me.txtLiteratur.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtLiteratur.Value = ""
         Me.txtLiteratur.ValueMember = ""
         '
@@ -523,12 +523,12 @@ Partial Class Beobachtung
         Me.txtWeitereBeobachter.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtWeitereBeobachter.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtWeitereBeobachter.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtWeitereBeobachter.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Empty
+        Me.txtWeitereBeobachter.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtWeitereBeobachter.ButtonImageUser = Nothing
         Me.txtWeitereBeobachter.ButtonTabStop = False
         Me.txtWeitereBeobachter.ButtonToolTip = ""
         Me.txtWeitereBeobachter.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtWeitereBeobachter.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.GroupBox
+        Me.txtWeitereBeobachter.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.tlpAllgemein.SetColumnSpan(Me.txtWeitereBeobachter, 3)
         Me.txtWeitereBeobachter.ContextMenuInt = Nothing
         Me.txtWeitereBeobachter.DisplayMember = ""
@@ -578,7 +578,7 @@ Partial Class Beobachtung
         Me.txtWeitereBeobachter.TextColor = System.Drawing.Color.Black
         Me.txtWeitereBeobachter.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtWeitereBeobachter.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtWeitereBeobachter.Type = NORNERIO.Standard.Controls.Eingabe.eType.VarChar
+        Me.txtWeitereBeobachter.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtWeitereBeobachter.Value = ""
         Me.txtWeitereBeobachter.ValueMember = ""
         '
@@ -599,12 +599,12 @@ Partial Class Beobachtung
         Me.txtMonat.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtMonat.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtMonat.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtMonat.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Empty
+        Me.txtMonat.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtMonat.ButtonImageUser = Nothing
         Me.txtMonat.ButtonTabStop = False
         Me.txtMonat.ButtonToolTip = ""
         Me.txtMonat.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtMonat.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.GroupBox
+        Me.txtMonat.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtMonat.ContextMenuInt = Nothing
         Me.txtMonat.DisplayMember = ""
         Me.txtMonat.DisplayText = ""
@@ -653,7 +653,7 @@ Partial Class Beobachtung
         Me.txtMonat.TextColor = System.Drawing.Color.Black
         Me.txtMonat.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtMonat.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtMonat.Type = NORNERIO.Standard.Controls.Eingabe.eType.VarChar
+        Me.txtMonat.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtMonat.Value = ""
         Me.txtMonat.ValueMember = ""
         '

@@ -411,7 +411,7 @@ Partial Public Class Beobachtungen_List
         If (bSoll = True) Then If (GridGroupingControl.Table.Records.Count = MaxListCount) Then bSoll = False
 
         ' Filterzeile ein- bzw. ausblenden
-        If bSoll = True Then GridGroupingControl.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.ExcelLike
+        If bSoll = True Then GridGroupingControl.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.Simple
         GridGroupingControl.IsShowFilterBar = bSoll
         ' Filters set in the bar are cleared when it is hidden, so no invisible filter keeps
         ' restricting the rows.

@@ -42,7 +42,7 @@ Partial Public Class Beobachtungen_List
 		iBuffer = 0
 		oInput = New Standard.Components.Forms.frmInput
 		With oInput
-			.Type = Standard.Controls.Eingabe.eType.Ganzzahl_String
+			.Type = Standard.Controls.Eingabe.eType.Textbox
 			.ClearItems()
 			.AddItem(100, "100")
 			.AddItem(250, "250")

@@ -424,7 +424,7 @@ Partial Public Class Beobachtungen_List
                 With Rec
 
                     'Wenn es der Datensatz ist, dann setzen als selektriert
-                    If clsGlobalFunctions.GUID_Equal(.GetData().Item("GUID_Daten").ToString, GUID_Daten) Then
+                    If BaseClasses.clsGlobalFunctions.GUID_Equal(.GetData().Item("GUID_Daten").ToString, GUID_Daten) Then
                         If Not .IsSelected Then
                             .SetSelected(True)
                         End If

@@ -81,7 +81,7 @@ Partial Public Class Beobachtungen_List
                 ' the example value are wrapped in UPPER to make the example match regardless
                 ' of case. The other engines get a plain LIKE.
                 Select Case _App.Database.DBMS
-                    Case eDBMS.Oracle, eDBMS.Firebird
+                    Case eDBMS.eOracle, eDBMS.Firebird
                         .SyntaxItems.AddItem("Art_Deutsch", "UPPER(Art_Deutsch) LIKE UPPER('Biber')", True)
                         .SyntaxItems.AddItem("Art_Wissenschaftlich", "UPPER(Art_Wissenschaftlich) LIKE UPPER('Castor fiber')", True)
                         .SyntaxItems.AddItem("Art_Wissenschaftlich (gültig)", "UPPER(TabArtenParent.Art_wissenschaftlich) LIKE UPPER('Castor fiber')", True)
@@ -123,7 +123,7 @@ Partial Public Class Beobachtungen_List
                     ' differ: UPPER on both sides for Oracle and Firebird, plain LIKE
                     ' elsewhere.
                     Select Case _App.Database.DBMS
-                        Case eDBMS.Oracle, eDBMS.Firebird
+                        Case eDBMS.eOracle, eDBMS.Firebird
                             .SyntaxItems.AddItem("Aktenzeichen", "UPPER(tblDatenZusatz.Aktenzeichen) LIKE UPPER('B 132')", True)
                             .SyntaxItems.AddItem("Alter", "tblDaten.ID_Alter IN (SELECT ID_Alter FROM tblAlter WHERE UPPER(Altersdefinition) LIKE UPPER('adultus'))", True)
                             .SyntaxItems.AddItem("Benachrichtigt", "tblDatenZusatz.Flag_Benachrichtigt = 1", True)

@@ -35,7 +35,7 @@ Partial Public Class Beobachtungen_List
         Dim dblWGS84 As Double
         Dim dblWGS84_Y As Double
         Dim dblDistance As Double
-        Dim udtCoords As clsFunctions.udtCoords
+        Dim udtCoords As BaseClasses.clsFunctions.udtCoords
 
         ' Both sides are lower-cased, so cell type names match regardless of case.
         If e.Style.CellType.Trim.ToLower = "ColumnHeaderCell".ToLower Then Exit Sub

@@ -64,7 +64,7 @@ Partial Public Class Beobachtungen_List
 
             ' Original Oracle-Fehlermeldungen übersetzen
             Select Case _App.Database.DBMS
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
                     ' The checks below look for German phrases such as "keine Treffer" and
                     ' "Mehrdeutiger Spaltenname", so Oracle messages are translated before those
                     ' checks run.
@@ -395,15 +395,15 @@ Partial Public Class Beobachtungen_List
         ' characters, dots, $ and #. Each dialect caps the sample at 1000 rows: TOP 1000 for
         ' Access, TOP (1000) for SQL Server and the default case, and ROWNUM < 1001 for Oracle.
         Select Case _App.Database.DBMS
-            Case Standard.BaseClasses.Enums.eDBMS.Access
+            Case Standard.BaseClasses.Enums.eDBMS.eAccess
                 dsData = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT TOP 1000 * FROM " & TableName, _
                                                            _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 
-            Case Standard.BaseClasses.Enums.eDBMS.SQLServer, Standard.BaseClasses.Enums.eDBMS.OdbcSQLServer
+            Case Standard.BaseClasses.Enums.eDBMS.eSQLServer, Standard.BaseClasses.Enums.eDBMS.OdbcSQLServer
                 dsData = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT TOP (1000) * FROM " & TableName, _
                                                            _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 
-            Case Standard.BaseClasses.Enums.eDBMS.Oracle
+            Case Standard.BaseClasses.Enums.eDBMS.eOracle
                 dsData = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT * FROM " & TableName & " WHERE ROWNUM < 1001", _
                                                            _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 

@@ -111,7 +111,7 @@ Partial Public Class Beobachtungen_List
                             .Refresh()
                         End With
 
-                        SetTrefferText(clsGlobalFunctions.FormatTausendertrennzeichen(GridGroupingControl.Table.Records.Count) & " Datensätze")
+                        SetTrefferText(BaseClasses.clsGlobalFunctions.FormatTausendertrennzeichen(GridGroupingControl.Table.Records.Count) & " Datensätze")
 
                         ' Later exports of this result use these names instead of the list's
                         ' own.
@@ -170,7 +170,7 @@ Partial Public Class Beobachtungen_List
                             ' Covers any count other than 0 or 1, shown with thousands
                             ' separators.
                             Case Else
-                                If MessageBox.Show("Von dem abgesetzten SQL-Statement sind " & clsGlobalFunctions.FormatTausendertrennzeichen(i) & " Datensätze betroffen." & vbNewLine & vbNewLine &
+                                If MessageBox.Show("Von dem abgesetzten SQL-Statement sind " & BaseClasses.clsGlobalFunctions.FormatTausendertrennzeichen(i) & " Datensätze betroffen." & vbNewLine & vbNewLine &
                             "Möchten Sie die Transaktion abschließen?",
                             _App.Version.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Warning) <> Windows.Forms.DialogResult.Yes Then
                                     _App.Database.RollbackTransaction()
@@ -191,7 +191,7 @@ Partial Public Class Beobachtungen_List
             ErrorMessage = _App.NetObjects.Access.TranslateOracleError(ex.Message)
 
             With _App.System
-                clsGlobalFunctions.ShowTaskDialog(.MainWindow, "MultiBaseCS", "SQL-Befehl nicht erfolgreich", TaskDialogIcon.Warning, "Bei der Verarbeitung der Abfrage ist ein Fehler aufgetreten." & vbNewLine & vbNewLine &
+                BaseClasses.clsGlobalFunctions.ShowTaskDialog(.MainWindow, "MultiBaseCS", "SQL-Befehl nicht erfolgreich", TaskDialogIcon.Warning, "Bei der Verarbeitung der Abfrage ist ein Fehler aufgetreten." & vbNewLine & vbNewLine &
                                             "Ursache: " & vbNewLine & ErrorMessage,
                                             TaskDialogCommonButtons.Ok, "Bitte ändern Sie Ihre Abfrage-Parameter so, dass die Abfrage fehlerfrei ausgeführt werden kann.", 200, "",
                                             TaskDialogIcon.Information)

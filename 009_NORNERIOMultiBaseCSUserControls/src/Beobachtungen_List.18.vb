@@ -307,9 +307,9 @@ Partial Public Class Beobachtungen_List
         ' mode.
         If RecordCount > -1 Then
             If Beobachtungen.FilterModus = clsBeobachtungenList.eFilterModus.AlleBeobachtungen Then
-                Text = clsGlobalFunctions.FormatTausendertrennzeichen(RecordCount) & " Beobachtungen"
+                Text = BaseClasses.clsGlobalFunctions.FormatTausendertrennzeichen(RecordCount) & " Beobachtungen"
             Else
-                Text = clsGlobalFunctions.FormatTausendertrennzeichen(RecordCount) & " Treffer"
+                Text = BaseClasses.clsGlobalFunctions.FormatTausendertrennzeichen(RecordCount) & " Treffer"
             End If
         Else
             Text = ""

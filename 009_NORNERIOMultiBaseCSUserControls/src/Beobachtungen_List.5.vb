@@ -65,7 +65,7 @@ Partial Public Class Beobachtungen_List
         Select Case _App.Database.DBMS
             ' Access and ADOCE return True here without the owner check. On those databases the
             ' lock is the last check an existing record gets.
-            Case Standard.BaseClasses.Enums.eDBMS.Access
+            Case Standard.BaseClasses.Enums.eDBMS.eAccess
                 'Bei Access wird aus Zeitgründen nicht der Datenbesitzer geprüft
                 Return True
 
@@ -109,7 +109,7 @@ Partial Public Class Beobachtungen_List
 
         'Sonderfälle:
         Select Case _App.Database.DBMS
-            Case Standard.BaseClasses.Enums.eDBMS.Access
+            Case Standard.BaseClasses.Enums.eDBMS.eAccess
                 'Bei Access wird aus Zeitgründen nicht der Datenbesitzer geprüft
                 Return True
 
@@ -148,7 +148,7 @@ Partial Public Class Beobachtungen_List
 
         'Sonderfälle:
         Select Case _App.Database.DBMS
-            Case Standard.BaseClasses.Enums.eDBMS.Access
+            Case Standard.BaseClasses.Enums.eDBMS.eAccess
                 'Bei Access wird aus Zeitgründen nicht der Datenbesitzer gleich mitgeprüft
                 Return True
 

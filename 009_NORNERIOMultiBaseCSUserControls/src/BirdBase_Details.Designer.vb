@@ -258,7 +258,7 @@ Partial Class BirdBase_Details
         Me.GridGroupingLogs.ColumnMinWidth = 80
         Me.GridGroupingLogs.Dock = System.Windows.Forms.DockStyle.Fill
         Me.GridGroupingLogs.ExcludeColumns = CType(resources.GetObject("GridGroupingLogs.ExcludeColumns"), System.Collections.Generic.List(Of String))
-        Me.GridGroupingLogs.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.FilterBar_AutoFiltering
+        Me.GridGroupingLogs.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.Simple
         Me.GridGroupingLogs.InternContextmenuOnHeaders_Enabled = False
         Me.GridGroupingLogs.InternContextmenuOnHeaders_ShowColumnSchema = False
         Me.GridGroupingLogs.InternContextmenuOnHeaders_ShowColumnSelector = False

@@ -241,9 +241,9 @@ Public Class BirdBase_Details
             If oItem IsNot Nothing Then oModus = oItem.Tag
             Dim oButton As ToolStripButton = TryCast(sender, ToolStripButton)
             If oButton IsNot Nothing Then oModus = oButton.Tag
-            If IsNumber(oModus) = False Then Exit Sub
+            If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(oModus) = False Then Exit Sub
         Else
-            If IsNumber(sTag) = False Then Exit Sub
+            If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(sTag) = False Then Exit Sub
             oModus = sTag
         End If
 
@@ -431,7 +431,7 @@ Public Class BirdBase_Details
         ' method also compares category texts as strings.
         sText1 = "A: Ringnummer"
         PropertyGridEx.Items.Add("Ringnummer", NZ(Beobachtungen.RingnummerText(False, False, ""), ""), True, sText1, "", True)
-        PropertyGridEx.Items.Add("Ringnummer (Alias)", Beobachtungen.RingnummerAlias(clsEnums.eSprache.Deutsch), True, sText1, "", True)
+        PropertyGridEx.Items.Add("Ringnummer (Alias)", Beobachtungen.RingnummerAlias(clsEnums.eSprache.German), True, sText1, "", True)
 
         sText1 = "B: Allgemeine Angaben"
 
@@ -569,8 +569,8 @@ Public Class BirdBase_Details
             End If
 
             If NZ(Wiederfund.Sonderkennzeichen, "").ToString.Trim <> "" Then PropertyGridEx.Items.Add("Sonderkennzeichen:", NZ(Wiederfund.Sonderkennzeichen, ""), True, sText1, "", True)
-            If NZ(Wiederfund.SonderkennzeichenArt(clsEnums.eSprache.Deutsch), "").ToString.Trim <> "" Then PropertyGridEx.Items.Add("Sonderkennzeichen (Art):", NZ(Wiederfund.SonderkennzeichenArt(clsEnums.eSprache.Deutsch), ""), True, sText1, "", True)
-            If NZ(Wiederfund.SonderkennzeichenInhalt(clsEnums.eSprache.Deutsch), "").ToString.Trim <> "" Then PropertyGridEx.Items.Add("Sonderkennzeichen (Inhalt):", NZ(Wiederfund.SonderkennzeichenInhalt(clsEnums.eSprache.Deutsch), ""), True, sText1, "", True)
+            If NZ(Wiederfund.SonderkennzeichenArt(clsEnums.eSprache.German), "").ToString.Trim <> "" Then PropertyGridEx.Items.Add("Sonderkennzeichen (Art):", NZ(Wiederfund.SonderkennzeichenArt(clsEnums.eSprache.German), ""), True, sText1, "", True)
+            If NZ(Wiederfund.SonderkennzeichenInhalt(clsEnums.eSprache.German), "").ToString.Trim <> "" Then PropertyGridEx.Items.Add("Sonderkennzeichen (Inhalt):", NZ(Wiederfund.SonderkennzeichenInhalt(clsEnums.eSprache.German), ""), True, sText1, "", True)
 
             PropertyGridEx.Items.Add("Flug: Richtung", NZ(Wiederfund.Flugrichtung, ""), True, sText1, "", True)
             PropertyGridEx.Items.Add("Flug: Strecke", _App.NetObjects.Functions.Flugstrecke_Text(CStr(NZ(Wiederfund.Flugstrecke, ""))), True, sText1, "", True)

@@ -43,7 +43,7 @@ Partial Class Briefe_List
         Me.GridGroupingControl.ColumnMinWidth = 100
         Me.GridGroupingControl.Dock = System.Windows.Forms.DockStyle.Fill
         Me.GridGroupingControl.ExcludeColumns = CType(resources.GetObject("GridGroupingControl.ExcludeColumns"), System.Collections.Generic.List(Of String))
-        Me.GridGroupingControl.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.All
+        Me.GridGroupingControl.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.Simple
         Me.GridGroupingControl.FreezeCaption = False
         Me.GridGroupingControl.InternContextmenuOnHeaders_Enabled = False
         Me.GridGroupingControl.InternContextmenuOnHeaders_ShowColumnSchema = False
@@ -105,7 +105,7 @@ Partial Class Briefe_List
         Me.SimpleFilterBar.ShowFieldSelector = True
         Me.SimpleFilterBar.Size = New System.Drawing.Size(711, 95)
         Me.SimpleFilterBar.TabIndex = 7
-        Me.SimpleFilterBar.WildCardModus = NORNERIO.Standard.Controls.SimpleFilterBar.eWildCardModus.ContainsWildcard
+        Me.SimpleFilterBar.WildCardModus = NORNERIO.Standard.Controls.SimpleFilterBar.eWildCardModus.VornUndHinten
         '
         'ImageListDruckIcons
         '

@@ -42,7 +42,7 @@ Public Class Combo_LRT
         If Application.Database.OLEDBConnection Is Nothing Then Exit Sub
         _DataTable?.Dispose()
         _DataTable = Nothing
-        _DataTable = Application.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.DS_Auswahl_LRT, False)
+        _DataTable = Application.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT, False)
 
         Dim LRTItem As ListViewItem
 

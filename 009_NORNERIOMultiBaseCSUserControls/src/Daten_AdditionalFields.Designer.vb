@@ -179,12 +179,12 @@ Partial Class Daten_AdditionalFields
         Me.txtMerkmal.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtMerkmal.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtMerkmal.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtMerkmal.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.NoImage
+        Me.txtMerkmal.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtMerkmal.ButtonImageUser = Nothing
         Me.txtMerkmal.ButtonTabStop = False
         Me.txtMerkmal.ButtonToolTip = ""
         Me.txtMerkmal.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtMerkmal.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ShowWarningIfNoMatch
+        Me.txtMerkmal.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtMerkmal.ContextMenuInt = Nothing
         Me.txtMerkmal.DisplayMember = ""
         Me.txtMerkmal.DisplayText = ""
@@ -233,7 +233,7 @@ Partial Class Daten_AdditionalFields
         Me.txtMerkmal.TextColor = System.Drawing.Color.Black
         Me.txtMerkmal.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtMerkmal.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtMerkmal.Type = NORNERIO.Standard.Controls.Eingabe.eType.Optional
+        Me.txtMerkmal.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtMerkmal.Value = ""
         Me.txtMerkmal.ValueMember = ""
         '
@@ -317,12 +317,12 @@ Partial Class Daten_AdditionalFields
         Me.txtGeprueftInfo.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtGeprueftInfo.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtGeprueftInfo.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtGeprueftInfo.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.NoImage
+        Me.txtGeprueftInfo.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtGeprueftInfo.ButtonImageUser = Nothing
         Me.txtGeprueftInfo.ButtonTabStop = False
         Me.txtGeprueftInfo.ButtonToolTip = ""
         Me.txtGeprueftInfo.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtGeprueftInfo.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ShowWarningIfNoMatch
+        Me.txtGeprueftInfo.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtGeprueftInfo.ContextMenuInt = Nothing
         Me.txtGeprueftInfo.DisplayMember = ""
         Me.txtGeprueftInfo.DisplayText = ""
@@ -371,7 +371,7 @@ Partial Class Daten_AdditionalFields
         Me.txtGeprueftInfo.TextColor = System.Drawing.Color.Black
         Me.txtGeprueftInfo.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtGeprueftInfo.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtGeprueftInfo.Type = NORNERIO.Standard.Controls.Eingabe.eType.Optional
+        Me.txtGeprueftInfo.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtGeprueftInfo.Value = ""
         Me.txtGeprueftInfo.ValueMember = ""
         '
@@ -447,12 +447,12 @@ Partial Class Daten_AdditionalFields
         Me.txtGeprueftAm.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtGeprueftAm.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtGeprueftAm.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtGeprueftAm.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.NoImage
+        Me.txtGeprueftAm.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtGeprueftAm.ButtonImageUser = Nothing
         Me.txtGeprueftAm.ButtonTabStop = False
         Me.txtGeprueftAm.ButtonToolTip = ""
         Me.txtGeprueftAm.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtGeprueftAm.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ShowWarningIfNoMatch
+        Me.txtGeprueftAm.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtGeprueftAm.ContextMenuInt = Nothing
         Me.txtGeprueftAm.DisplayMember = ""
         Me.txtGeprueftAm.DisplayText = ""
@@ -501,7 +501,7 @@ Partial Class Daten_AdditionalFields
         Me.txtGeprueftAm.TextColor = System.Drawing.Color.Black
         Me.txtGeprueftAm.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtGeprueftAm.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtGeprueftAm.Type = NORNERIO.Standard.Controls.Eingabe.eType.Date
+        Me.txtGeprueftAm.Type = NORNERIO.Standard.Controls.Eingabe.eType.Datum
         Me.txtGeprueftAm.Value = ""
         Me.txtGeprueftAm.ValueMember = ""
         '
@@ -513,12 +513,12 @@ Partial Class Daten_AdditionalFields
         Me.txtMasse.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtMasse.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtMasse.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtMasse.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.NoImage
+        Me.txtMasse.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtMasse.ButtonImageUser = Nothing
         Me.txtMasse.ButtonTabStop = False
         Me.txtMasse.ButtonToolTip = ""
         Me.txtMasse.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtMasse.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ShowWarningIfNoMatch
+        Me.txtMasse.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtMasse.ContextMenuInt = Nothing
         Me.txtMasse.DisplayMember = ""
         Me.txtMasse.DisplayText = ""
@@ -567,7 +567,7 @@ Partial Class Daten_AdditionalFields
         Me.txtMasse.TextColor = System.Drawing.Color.Black
         Me.txtMasse.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtMasse.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtMasse.Type = NORNERIO.Standard.Controls.Eingabe.eType.Optional
+        Me.txtMasse.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtMasse.Value = ""
         Me.txtMasse.ValueMember = ""
         '
@@ -579,12 +579,12 @@ Partial Class Daten_AdditionalFields
         Me.txtLen5Finger.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtLen5Finger.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtLen5Finger.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtLen5Finger.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.NoImage
+        Me.txtLen5Finger.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtLen5Finger.ButtonImageUser = Nothing
         Me.txtLen5Finger.ButtonTabStop = False
         Me.txtLen5Finger.ButtonToolTip = ""
         Me.txtLen5Finger.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtLen5Finger.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ShowWarningIfNoMatch
+        Me.txtLen5Finger.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtLen5Finger.ContextMenuInt = Nothing
         Me.txtLen5Finger.DisplayMember = ""
         Me.txtLen5Finger.DisplayText = ""
@@ -633,7 +633,7 @@ Partial Class Daten_AdditionalFields
         Me.txtLen5Finger.TextColor = System.Drawing.Color.Black
         Me.txtLen5Finger.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtLen5Finger.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtLen5Finger.Type = NORNERIO.Standard.Controls.Eingabe.eType.Optional
+        Me.txtLen5Finger.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtLen5Finger.Value = ""
         Me.txtLen5Finger.ValueMember = ""
         '
@@ -645,12 +645,12 @@ Partial Class Daten_AdditionalFields
         Me.txtLenDaumen.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtLenDaumen.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtLenDaumen.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtLenDaumen.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.NoImage
+        Me.txtLenDaumen.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtLenDaumen.ButtonImageUser = Nothing
         Me.txtLenDaumen.ButtonTabStop = False
         Me.txtLenDaumen.ButtonToolTip = ""
         Me.txtLenDaumen.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtLenDaumen.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ShowWarningIfNoMatch
+        Me.txtLenDaumen.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtLenDaumen.ContextMenuInt = Nothing
         Me.txtLenDaumen.DisplayMember = ""
         Me.txtLenDaumen.DisplayText = ""
@@ -699,7 +699,7 @@ Partial Class Daten_AdditionalFields
         Me.txtLenDaumen.TextColor = System.Drawing.Color.Black
         Me.txtLenDaumen.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtLenDaumen.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtLenDaumen.Type = NORNERIO.Standard.Controls.Eingabe.eType.Optional
+        Me.txtLenDaumen.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtLenDaumen.Value = ""
         Me.txtLenDaumen.ValueMember = ""
         '
@@ -711,12 +711,12 @@ Partial Class Daten_AdditionalFields
         Me.txtLenUnterarm.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtLenUnterarm.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtLenUnterarm.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtLenUnterarm.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.NoImage
+        Me.txtLenUnterarm.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtLenUnterarm.ButtonImageUser = Nothing
         Me.txtLenUnterarm.ButtonTabStop = False
         Me.txtLenUnterarm.ButtonToolTip = ""
         Me.txtLenUnterarm.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtLenUnterarm.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ShowWarningIfNoMatch
+        Me.txtLenUnterarm.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtLenUnterarm.ContextMenuInt = Nothing
         Me.txtLenUnterarm.DisplayMember = ""
         Me.txtLenUnterarm.DisplayText = ""
@@ -765,7 +765,7 @@ Partial Class Daten_AdditionalFields
         Me.txtLenUnterarm.TextColor = System.Drawing.Color.Black
         Me.txtLenUnterarm.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtLenUnterarm.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtLenUnterarm.Type = NORNERIO.Standard.Controls.Eingabe.eType.Optional
+        Me.txtLenUnterarm.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtLenUnterarm.Value = ""
         Me.txtLenUnterarm.ValueMember = ""
         '
@@ -805,12 +805,12 @@ Partial Class Daten_AdditionalFields
         Me.txtDurchgang.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtDurchgang.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtDurchgang.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtDurchgang.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.NoImage
+        Me.txtDurchgang.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtDurchgang.ButtonImageUser = Nothing
         Me.txtDurchgang.ButtonTabStop = False
         Me.txtDurchgang.ButtonToolTip = ""
         Me.txtDurchgang.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtDurchgang.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ShowWarningIfNoMatch
+        Me.txtDurchgang.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtDurchgang.ContextMenuInt = Nothing
         Me.txtDurchgang.DisplayMember = ""
         Me.txtDurchgang.DisplayText = ""
@@ -859,7 +859,7 @@ Partial Class Daten_AdditionalFields
         Me.txtDurchgang.TextColor = System.Drawing.Color.Black
         Me.txtDurchgang.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtDurchgang.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtDurchgang.Type = NORNERIO.Standard.Controls.Eingabe.eType.Optional
+        Me.txtDurchgang.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtDurchgang.Value = ""
         Me.txtDurchgang.ValueMember = ""
         '

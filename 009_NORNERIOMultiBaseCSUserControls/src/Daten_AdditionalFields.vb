@@ -57,7 +57,7 @@ Public Class Daten_AdditionalFields
     Private ReadOnly Property CanEditInt As Boolean
         Get
             ' Without a record GUID nothing is editable, whatever CanEdit says.
-            If clsGlobalFunctions.GUID_Empty(GUID_Daten) Then Return False
+            If BaseClasses.clsGlobalFunctions.GUID_Empty(GUID_Daten) Then Return False
 
             Return CanEdit
         End Get
@@ -629,7 +629,7 @@ Public Class Daten_AdditionalFields
             ' entry in the list.
             If sValue.Trim = "" Then
                 GUID_Wert = Guid.Empty
-                sValue = clsGlobalFunctions.FormatGUID_Std(GUID_Wert.ToString)
+                sValue = BaseClasses.clsGlobalFunctions.FormatGUID_Std(GUID_Wert.ToString)
             End If
 
             ' The person table is rebuilt when none exists or when the Persons dataset changed
@@ -794,7 +794,7 @@ Public Class Daten_AdditionalFields
         ' without setting ErrorMessage.
         If Me.Beobachtung Is Nothing Then Return True
 
-        If clsGlobalFunctions.GUID_Empty(Me.Beobachtung.GUID_Daten) Then
+        If BaseClasses.clsGlobalFunctions.GUID_Empty(Me.Beobachtung.GUID_Daten) Then
             Return False
         End If
 
@@ -807,7 +807,7 @@ Public Class Daten_AdditionalFields
         If Me.Beobachtung.HasChanges = False And Me.Beobachtung.HasChangesDetails = False And Me.Beobachtung.HasChangesZusatz = False And Me.Beobachtung.HasChangesAutoData = False Then Return True
 
         If Me.Beobachtung.CanStore = False Then
-            ErrorMessage = clsGlobalFunctions.StringListToString(Me.Beobachtung.LastCanStoreErrors, "", "", True, "", vbCrLf)
+            ErrorMessage = BaseClasses.clsGlobalFunctions.StringListToString(Me.Beobachtung.LastCanStoreErrors, "", "", True, "", vbCrLf)
             Return False
         End If
 
@@ -819,7 +819,7 @@ Public Class Daten_AdditionalFields
                 RaiseEvent Stored()
                 Return True
             Else
-                ErrorMessage = clsGlobalFunctions.StringListToString(Me.Beobachtung.LastCanStoreErrors, "", "", True, "", vbCrLf)
+                ErrorMessage = BaseClasses.clsGlobalFunctions.StringListToString(Me.Beobachtung.LastCanStoreErrors, "", "", True, "", vbCrLf)
                 Return False
             End If
         Else

@@ -315,12 +315,12 @@ Public Class Daten_Info
 
         If _Beobachtung.ID_AddIn = eAddIn.BatBase Then
             PropertyGridEx.Items.Add("Ringnummer", _Beobachtung.Ringnummer, True, "G: BatBase", "", True)
-            PropertyGridEx.Items.Add("Art der Beobachtung", _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.FundTyp, CStr(_Beobachtung.ID_FundTyp), eSprache.Deutsch), True, "G: BatBase", "", True)
+            PropertyGridEx.Items.Add("Art der Beobachtung", _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.FundTyp, CStr(_Beobachtung.ID_FundTyp), eSprache.German), True, "G: BatBase", "", True)
         End If
 
         If _Beobachtung.ID_AddIn = eAddIn.BirdBase Then
             PropertyGridEx.Items.Add("Ringnummer", _Beobachtung.RingnummerText, True, "G: BirdBase", "", True)
-            PropertyGridEx.Items.Add("Art der Beobachtung", _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.FundTyp, CStr(_Beobachtung.ID_FundTyp), eSprache.Deutsch), True, "G: BirdBase", "", True)
+            PropertyGridEx.Items.Add("Art der Beobachtung", _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.FundTyp, CStr(_Beobachtung.ID_FundTyp), eSprache.German), True, "G: BirdBase", "", True)
 
             ' BirdBase additionally looks up the place name by GUID_Ort. This adds a second
             ' Fundort row in its own group, only when a place is linked.

@@ -159,7 +159,7 @@ Public Class FFHLRT_Analysis_1
                 With txtLRT
                     .Type = FilterTextBox.eType.any_digit
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Ref_Combo_LRT, True, 0, clsEnums.eAddInType.None, SqlClause, ""), sColumn, _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Ref_Combo_LRT), Cols)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Ref_Combo_LRT, True, 0, clsEnums.eAddInType.Unbekannt, SqlClause, ""), sColumn, _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Ref_Combo_LRT), Cols)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else

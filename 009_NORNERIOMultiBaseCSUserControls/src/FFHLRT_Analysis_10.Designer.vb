@@ -46,12 +46,12 @@ Partial Class FFHLRT_Analysis_10
         Me.txtEndJahr.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtEndJahr.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtEndJahr.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtEndJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.NotSet
+        Me.txtEndJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtEndJahr.ButtonImageUser = Nothing
         Me.txtEndJahr.ButtonTabStop = False
         Me.txtEndJahr.ButtonToolTip = ""
         Me.txtEndJahr.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtEndJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.TreeView
+        Me.txtEndJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtEndJahr.ContextMenuInt = Nothing
         Me.txtEndJahr.DisplayMember = ""
         Me.txtEndJahr.DisplayText = ""
@@ -99,7 +99,7 @@ Partial Class FFHLRT_Analysis_10
         Me.txtEndJahr.TextColor = System.Drawing.Color.Black
         Me.txtEndJahr.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtEndJahr.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtEndJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.ListDropDown
+        Me.txtEndJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtEndJahr.Value = ""
         Me.txtEndJahr.ValueMember = ""
         '
@@ -113,12 +113,12 @@ Partial Class FFHLRT_Analysis_10
         Me.txtStartJahr.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtStartJahr.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtStartJahr.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtStartJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.NotSet
+        Me.txtStartJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtStartJahr.ButtonImageUser = Nothing
         Me.txtStartJahr.ButtonTabStop = False
         Me.txtStartJahr.ButtonToolTip = ""
         Me.txtStartJahr.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtStartJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.TreeView
+        Me.txtStartJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtStartJahr.ContextMenuInt = Nothing
         Me.txtStartJahr.DisplayMember = ""
         Me.txtStartJahr.DisplayText = ""
@@ -166,7 +166,7 @@ Partial Class FFHLRT_Analysis_10
         Me.txtStartJahr.TextColor = System.Drawing.Color.Black
         Me.txtStartJahr.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtStartJahr.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtStartJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.ListDropDown
+        Me.txtStartJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtStartJahr.Value = ""
         Me.txtStartJahr.ValueMember = ""
         '
@@ -206,12 +206,12 @@ Partial Class FFHLRT_Analysis_10
         Me.cboBundesland.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboBundesland.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboBundesland.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboBundesland.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.NotSet
+        Me.cboBundesland.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboBundesland.ButtonImageUser = Nothing
         Me.cboBundesland.ButtonTabStop = False
         Me.cboBundesland.ButtonToolTip = ""
         Me.cboBundesland.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboBundesland.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.TreeView
+        Me.cboBundesland.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboBundesland.ContextMenuInt = Nothing
         Me.cboBundesland.DisplayMember = ""
         Me.cboBundesland.DisplayText = ""
@@ -259,7 +259,7 @@ Partial Class FFHLRT_Analysis_10
         Me.cboBundesland.TextColor = System.Drawing.Color.Black
         Me.cboBundesland.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboBundesland.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboBundesland.Type = NORNERIO.Standard.Controls.Eingabe.eType.ListDropDown
+        Me.cboBundesland.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.cboBundesland.Value = ""
         Me.cboBundesland.ValueMember = ""
         '
@@ -338,12 +338,12 @@ Partial Class FFHLRT_Analysis_10
         Me.cboJahr.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboJahr.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboJahr.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.NotSet
+        Me.cboJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboJahr.ButtonImageUser = Nothing
         Me.cboJahr.ButtonTabStop = False
         Me.cboJahr.ButtonToolTip = ""
         Me.cboJahr.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.TreeView
+        Me.cboJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboJahr.ContextMenuInt = Nothing
         Me.cboJahr.DisplayMember = ""
         Me.cboJahr.DisplayText = ""
@@ -391,7 +391,7 @@ Partial Class FFHLRT_Analysis_10
         Me.cboJahr.TextColor = System.Drawing.Color.Black
         Me.cboJahr.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboJahr.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.ListDropDown
+        Me.cboJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.cboJahr.Value = ""
         Me.cboJahr.ValueMember = ""
         '

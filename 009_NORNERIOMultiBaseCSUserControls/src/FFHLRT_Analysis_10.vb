@@ -134,7 +134,7 @@ Public Class FFHLRT_Analysis_10
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.dsLRT, _
                             IncludeEmpty:=True, _
                             EmptySortOrderValue:=0, _
-                            AddIn:=clsEnums.eAddInType.None, _
+                            AddIn:=clsEnums.eAddInType.Unbekannt, _
                             SQLFilter:=sFilter, _
                             TextEmpty:="- Alle LRT-Typen -"), _
                           TextMember:=sDisplayMember, _

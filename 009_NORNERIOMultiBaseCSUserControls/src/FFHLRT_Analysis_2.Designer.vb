@@ -51,12 +51,12 @@ Partial Class FFHLRT_Analysis_2
         cboEndJahr.AutoCompleteMode = AutoCompleteMode.None
         cboEndJahr.AutoSizeMode = AutoSizeMode.GrowAndShrink
         cboEndJahr.BackGroundColor = Color.Empty
-        cboEndJahr.ButtonImage = Standard.Controls.Eingabe.eButtonImage.None
+        cboEndJahr.ButtonImage = Standard.Controls.Eingabe.eButtonImage.Standard
         cboEndJahr.ButtonImageUser = Nothing
         cboEndJahr.ButtonTabStop = False
         cboEndJahr.ButtonToolTip = ""
         cboEndJahr.CharacterCasing = CharacterCasing.Normal
-        cboEndJahr.CheckListItemsMode = Standard.Controls.Eingabe.eCheckListItemsMode.None
+        cboEndJahr.CheckListItemsMode = Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         cboEndJahr.ContextMenuInt = Nothing
         cboEndJahr.DisplayMember = ""
         cboEndJahr.DisplayText = ""
@@ -104,7 +104,7 @@ Partial Class FFHLRT_Analysis_2
         cboEndJahr.TextColor = Color.Black
         cboEndJahr.TextReadOnlyBackColor = Color.FromArgb(CByte(248), CByte(248), CByte(248))
         cboEndJahr.TextReadOnlyColor = Color.Gray
-        cboEndJahr.Type = Standard.Controls.Eingabe.eType.Numeric
+        cboEndJahr.Type = Standard.Controls.Eingabe.eType.Textbox
         cboEndJahr.Value = ""
         cboEndJahr.ValueMember = ""
         ' 
@@ -115,12 +115,12 @@ Partial Class FFHLRT_Analysis_2
         cboStartJahr.AutoCompleteMode = AutoCompleteMode.None
         cboStartJahr.AutoSizeMode = AutoSizeMode.GrowAndShrink
         cboStartJahr.BackGroundColor = Color.Empty
-        cboStartJahr.ButtonImage = Standard.Controls.Eingabe.eButtonImage.None
+        cboStartJahr.ButtonImage = Standard.Controls.Eingabe.eButtonImage.Standard
         cboStartJahr.ButtonImageUser = Nothing
         cboStartJahr.ButtonTabStop = False
         cboStartJahr.ButtonToolTip = ""
         cboStartJahr.CharacterCasing = CharacterCasing.Normal
-        cboStartJahr.CheckListItemsMode = Standard.Controls.Eingabe.eCheckListItemsMode.None
+        cboStartJahr.CheckListItemsMode = Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         cboStartJahr.ContextMenuInt = Nothing
         cboStartJahr.DisplayMember = ""
         cboStartJahr.DisplayText = ""
@@ -168,7 +168,7 @@ Partial Class FFHLRT_Analysis_2
         cboStartJahr.TextColor = Color.Black
         cboStartJahr.TextReadOnlyBackColor = Color.FromArgb(CByte(248), CByte(248), CByte(248))
         cboStartJahr.TextReadOnlyColor = Color.Gray
-        cboStartJahr.Type = Standard.Controls.Eingabe.eType.Numeric
+        cboStartJahr.Type = Standard.Controls.Eingabe.eType.Textbox
         cboStartJahr.Value = ""
         cboStartJahr.ValueMember = ""
         ' 

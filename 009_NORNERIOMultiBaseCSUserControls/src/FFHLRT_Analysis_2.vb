@@ -144,7 +144,7 @@ Public Class FFHLRT_Analysis_2
                 With txtLRT
                     .Type = Standard.Controls.FilterTextBox.eType.Numeric
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFH_LangzeitRegler, True, 0, BaseClasses.clsEnums.eAddInType.None, sTblFilter, ""),
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFH_LangzeitRegler, True, 0, BaseClasses.clsEnums.eAddInType.Unbekannt, sTblFilter, ""),
                                   sDisplayMember, CStr(_App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFH_LangzeitRegler)), DatasetColumns)
                     .IsShowAllIfOnlyOneLeft = True
                 End With

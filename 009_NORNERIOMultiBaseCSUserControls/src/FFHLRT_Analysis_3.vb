@@ -30,7 +30,7 @@ Public Class FFHLRT_Analysis_3
     End Property
     Public Property Jahr() As Integer
         Get
-            If clsGlobalFunctions.IsNumber(cboJahr.Value) Then
+            If BaseClasses.clsGlobalFunctions.IsNumber(cboJahr.Value) Then
                 Return CInt(cboJahr.Value)
             Else
                 Return 0
@@ -175,7 +175,7 @@ Public Class FFHLRT_Analysis_3
 #Region "Eventhandler"
     Private Sub txtJahr_ValueChanged() Handles cboJahr.ValueChanged
         If _IsLoading Then Exit Sub
-        If Not clsGlobalFunctions.IsNumber(cboJahr.Value) Then Exit Sub
+        If Not BaseClasses.clsGlobalFunctions.IsNumber(cboJahr.Value) Then Exit Sub
         _App.NetObjects.Registry.Save34uAppSetting(_App.Version.AppTitle, "FFHLRT_Analysis_3_Jahr", cboJahr.Value)
     End Sub
     Private Sub cmdCheckAll_Zustand_Click(sender As Object, e As EventArgs) Handles cmdCheckAll_Zustand.Click

@@ -94,7 +94,7 @@ Partial Class FFHLRT_Analysis_4
         Me.cboJahr.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboJahr.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboJahr.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Dropdown
+        Me.cboJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboJahr.ButtonImageUser = Nothing
         Me.cboJahr.ButtonTabStop = False
         Me.cboJahr.ButtonToolTip = ""
@@ -147,7 +147,7 @@ Partial Class FFHLRT_Analysis_4
         Me.cboJahr.TextColor = System.Drawing.Color.Black
         Me.cboJahr.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboJahr.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.Zahl
+        Me.cboJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.cboJahr.Value = ""
         Me.cboJahr.ValueMember = ""
         '

@@ -183,7 +183,7 @@ Public Class FFHLRT_Analysis_4
                 With Me.txtLRT
                     .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.ZahlOhneTausenderTrenner
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.ComboDataset_LRT, True, 0, clsEnums.eAddInType.None, Filter, ""), ColumnText, CStr(_App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.ComboDataset_LRT)), ColumnKeyValues)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.ComboDataset_LRT, True, 0, clsEnums.eAddInType.Unbekannt, Filter, ""), ColumnText, CStr(_App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.ComboDataset_LRT)), ColumnKeyValues)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
 

@@ -41,12 +41,12 @@ Partial Class FFHLRT_Analysis_5
         Me.cboOrt.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboOrt.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboOrt.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboOrt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Ellipsis
+        Me.cboOrt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboOrt.ButtonImageUser = Nothing
         Me.cboOrt.ButtonTabStop = False
         Me.cboOrt.ButtonToolTip = ""
         Me.cboOrt.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboOrt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Text_and_Value
+        Me.cboOrt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboOrt.ContextMenuInt = Nothing
         Me.cboOrt.DisplayMember = ""
         Me.cboOrt.DisplayText = ""
@@ -94,7 +94,7 @@ Partial Class FFHLRT_Analysis_5
         Me.cboOrt.TextColor = System.Drawing.Color.Black
         Me.cboOrt.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboOrt.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboOrt.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox_DropDownList
+        Me.cboOrt.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.cboOrt.Value = ""
         Me.cboOrt.ValueMember = ""
         '
@@ -141,12 +141,12 @@ Partial Class FFHLRT_Analysis_5
         Me.cboJahr.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboJahr.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboJahr.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Ellipsis
+        Me.cboJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboJahr.ButtonImageUser = Nothing
         Me.cboJahr.ButtonTabStop = False
         Me.cboJahr.ButtonToolTip = ""
         Me.cboJahr.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Text_and_Value
+        Me.cboJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboJahr.ContextMenuInt = Nothing
         Me.cboJahr.DisplayMember = ""
         Me.cboJahr.DisplayText = ""
@@ -194,7 +194,7 @@ Partial Class FFHLRT_Analysis_5
         Me.cboJahr.TextColor = System.Drawing.Color.Black
         Me.cboJahr.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboJahr.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox_DropDownList
+        Me.cboJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.cboJahr.Value = ""
         Me.cboJahr.ValueMember = ""
         '

@@ -127,7 +127,7 @@ Public Class FFHLRT_Analysis_5
                 With Me.txtLRT
                     .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DataTable
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(Me._App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFHLRTTypen, True, 0, NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eAddInType.None, sWhere, ""), sDisplay, CStr(Me._App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFHLRTTypen)), columns)
+                    .AddDataTable(Me._App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFHLRTTypen, True, 0, NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eAddInType.Unbekannt, sWhere, ""), sDisplay, CStr(Me._App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFHLRTTypen)), columns)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else

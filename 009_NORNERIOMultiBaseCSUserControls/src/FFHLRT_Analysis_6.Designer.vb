@@ -61,12 +61,12 @@ Partial Class FFHLRT_Analysis_6
         Me.cboJahr.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboJahr.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboJahr.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.LeftArrow
+        Me.cboJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboJahr.ButtonImageUser = Nothing
         Me.cboJahr.ButtonTabStop = False
         Me.cboJahr.ButtonToolTip = ""
         Me.cboJahr.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Multiple
+        Me.cboJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboJahr.ContextMenuInt = Nothing
         Me.cboJahr.DisplayMember = ""
         Me.cboJahr.DisplayText = ""
@@ -114,7 +114,7 @@ Partial Class FFHLRT_Analysis_6
         Me.cboJahr.TextColor = System.Drawing.Color.Black
         Me.cboJahr.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboJahr.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.Auswahl_DropDownList
+        Me.cboJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.cboJahr.Value = ""
         Me.cboJahr.ValueMember = ""
         '

@@ -101,10 +101,10 @@ Partial Public Class FFHLRT_Bewertungen
             iID_KBSLRT = CInt(Standard.Components.clsGlobalFunctions.NZ(oRow.Cells("ID_KBSLRT").Value, 0))
 
             Select Case iID_KBSLRT
-                Case _App.NetObjects.Functions.GetIDKBSLRT(clsEnums.eKBSLRTGruppe.Arteninventar)
+                Case _App.NetObjects.Functions.GetIDKBSLRT(clsEnums.eKBSLRTGruppe.Gesamtbewertung_Arteninventar)
                     oRow.Cells("Bewertung_Grid").Value = oAggregation.BewertungArteninventar
                     oAggregation.Gutachterlich_Art = CInt(Standard.Components.clsGlobalFunctions.NZ(oRow.Cells("Bewertung_Gutachterlich_Grid").Value, 0))
-                Case _App.NetObjects.Functions.GetIDKBSLRT(clsEnums.eKBSLRTGruppe.Habitatstrukturen)
+                Case _App.NetObjects.Functions.GetIDKBSLRT(clsEnums.eKBSLRTGruppe.Gesamtbewertung_Habitatstrukturen)
                     oRow.Cells("Bewertung_Grid").Value = oAggregation.BewertungHabitat
                     oAggregation.Gutachterlich_Hab = CInt(Standard.Components.clsGlobalFunctions.NZ(oRow.Cells("Bewertung_Gutachterlich_Grid").Value, 0))
                 Case _App.NetObjects.Functions.GetIDKBSLRT(clsEnums.eKBSLRTGruppe.Beeintraechtigung)
@@ -303,7 +303,7 @@ Partial Public Class FFHLRT_Bewertungen
             .IsHeaderVisible = True
             .Text = _App.Version.AppTitle
             .HeaderText = "Bewertungsmerkmale übernehmen"
-            .Type = Eingabe.eType.ComboBox
+            .Type = Eingabe.eType.DropDown
             .ClearItems()
         End With
 
@@ -408,9 +408,9 @@ Partial Public Class FFHLRT_Bewertungen
             ' Group rows store their expert rating and then still reach AddBewertung; only the
             ' overall row is skipped.
             Select Case iID_KBSLRT
-                Case _App.NetObjects.Functions.GetIDKBSLRT(clsEnums.eKBSLRTGruppe.Arteninventar)
+                Case _App.NetObjects.Functions.GetIDKBSLRT(clsEnums.eKBSLRTGruppe.Gesamtbewertung_Arteninventar)
                     oAggregation.Gutachterlich_Art = iBewertungGutachterlich
-                Case _App.NetObjects.Functions.GetIDKBSLRT(clsEnums.eKBSLRTGruppe.Habitatstrukturen)
+                Case _App.NetObjects.Functions.GetIDKBSLRT(clsEnums.eKBSLRTGruppe.Gesamtbewertung_Habitatstrukturen)
                     oAggregation.Gutachterlich_Hab = iBewertungGutachterlich
                 Case _App.NetObjects.Functions.GetIDKBSLRT(clsEnums.eKBSLRTGruppe.Beeintraechtigung)
                     oAggregation.Gutachterlich_Beein = iBewertungGutachterlich

@@ -325,7 +325,7 @@ Partial Public Class FFHLRT_Bewertungen
         If _Ort_TF IsNot Nothing Then
             ' The check uses the GUID_Ort_TF property, while the marker uses the GUID stored on
             ' the loaded object.
-            If Not clsGlobalFunctions.GUID_Empty(GUID_Ort_TF) Then
+            If Not BaseClasses.clsGlobalFunctions.GUID_Empty(GUID_Ort_TF) Then
                 GUID_Ort = _Ort_TF.GUID_Ort
                 geo = _Ort_TF.Geometry
                 xWGS84 = _Ort_TF.xWGS84
@@ -335,7 +335,7 @@ Partial Public Class FFHLRT_Bewertungen
 
         If geo Is Nothing Then
             If _Ort_UG IsNot Nothing Then
-                If Not clsGlobalFunctions.GUID_Empty(GUID_Ort_UG) Then
+                If Not BaseClasses.clsGlobalFunctions.GUID_Empty(GUID_Ort_UG) Then
                     GUID_Ort = _Ort_UG.GUID_Ort
                     geo = _Ort_UG.Geometry
                     xWGS84 = _Ort_UG.xWGS84
@@ -369,7 +369,7 @@ Partial Public Class FFHLRT_Bewertungen
 
         ' When the grid belongs to the sub-area itself, the overall-assessment panel stays
         ' collapsed and no data is loaded.
-        If clsGlobalFunctions.GUID_Equal(_GUID_Ort_Grid, GUID_Ort_TF) Then
+        If BaseClasses.clsGlobalFunctions.GUID_Equal(_GUID_Ort_Grid, GUID_Ort_TF) Then
             SplitterGrid.Panel2Collapsed = True
             Exit Sub
         End If
@@ -447,7 +447,7 @@ Partial Public Class FFHLRT_Bewertungen
     Private Sub RefreshHeader()
         ' The heading names the sub-area when the grid place equals the sub-area GUID, and the
         ' study area otherwise.
-        If clsGlobalFunctions.GUID_Equal(_GUID_Ort_Grid, GUID_Ort_TF) Then
+        If BaseClasses.clsGlobalFunctions.GUID_Equal(_GUID_Ort_Grid, GUID_Ort_TF) Then
             ' VB evaluates + before &, so 1 is added to each year before it is concatenated, not
             ' appended as a digit. If the period functions return 2012 and 2017, the heading reads
             ' "2013 bis 2018".

@@ -56,7 +56,7 @@ Partial Public Class FFHLRT_Bewertungen
 
         ' When the site is the TF, the parameter option and the TG supplementary info apply. Every
         ' other site always gets parameters from the UG.
-        If clsGlobalFunctions.GUID_Equal(GUID_Ort, GUID_Ort_TF) Then
+        If BaseClasses.clsGlobalFunctions.GUID_Equal(GUID_Ort, GUID_Ort_TF) Then
             With FFHKBSLRTItems
                 .AddParameter = _App.Optionen.AddInSettings.FFHUseBewertungTGs
                 .AddEmptyParameter = IsShowEmptyParameters
@@ -202,7 +202,7 @@ Partial Public Class FFHLRT_Bewertungen
 
         RefreshRowStyle(False)
 
-        Dim Errors As List(Of clsFunctions.udtCheckFFHItems)
+        Dim Errors As List(Of BaseClasses.clsFunctions.udtCheckFFHItems)
         Dim ErrortText As New Text.StringBuilder
         ' The messages are joined with "|" and split again below. With two errors, "A: x|B: y"
         ' becomes two tooltip lines and, in Tag, two paragraphs. A "|" inside a message is split
@@ -242,7 +242,7 @@ Partial Public Class FFHLRT_Bewertungen
             ' The overall assessment panel stays collapsed without a site, even when the option is
             ' on.
             If GUID_Ort.Trim = "" Then IsCollapsed = True
-            If clsGlobalFunctions.GUID_Equal(_GUID_Ort_Grid, GUID_Ort_TF) Then IsCollapsed = True
+            If BaseClasses.clsGlobalFunctions.GUID_Equal(_GUID_Ort_Grid, GUID_Ort_TF) Then IsCollapsed = True
 
             SplitterGrid.Panel2Collapsed = IsCollapsed
         Else

@@ -86,7 +86,7 @@ Partial Public Class FFHLRT_Bewertungen
             End If
 
             ' Rows without a numeric ID_KBSLRT are never stored.
-            If Not IsNumber(Row.Cells("ID_KBSLRT").Value) Then
+            If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Row.Cells("ID_KBSLRT").Value) Then
                 Continue For
             End If
 
@@ -123,14 +123,14 @@ Partial Public Class FFHLRT_Bewertungen
                         .Wert_String = Wert_GridValue
 
                     Case BaseClasses.clsEnums.eFFHDataType.enumission_Is_for_ZeitToleranz, BaseClasses.clsEnums.eFFHDataType.enumission_Is_for_ProzentToleranz, BaseClasses.clsEnums.eFFHDataType.enumission_Is_for_GebietToleranz, BaseClasses.clsEnums.eFFHDataType.enumission_Is_for_XYToleranz
-                        If IsNumber(Wert_GridValue) Then
+                        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Wert_GridValue) Then
                             .Wert_Long = CLng(Wert_GridValue)
                         Else
                             .Wert_Long = Nothing
                         End If
 
                     Case BaseClasses.clsEnums.eFFHDataType.Fundangaben_Gradation, BaseClasses.clsEnums.eFFHDataType.Fundangaben_Individuen, BaseClasses.clsEnums.eFFHDataType.Fundangaben_Deckung, BaseClasses.clsEnums.eFFHDataType.Fundangaben_Biomasse
-                        If IsNumber(Wert_GridValue) Then
+                        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Wert_GridValue) Then
                             ' Dots are turned into commas, so "2.5" and "2,5" both reach CDbl_DE
                             ' as "2,5".
                             .Wert_Double = CDbl_DE(Wert_GridValue.Replace(".", ","))
@@ -141,7 +141,7 @@ Partial Public Class FFHLRT_Bewertungen
                     ' These percent types carry only a value, no rating. Entered percent is stored
                     ' as a fraction: "35" becomes 0.35.
                     Case BaseClasses.clsEnums.eFFHDataType.Prozent_BM, BaseClasses.clsEnums.eFFHDataType.Prozent_BM2, BaseClasses.clsEnums.eFFHDataType.Prozent_Gradation, BaseClasses.clsEnums.eFFHDataType.Prozent_Individuen
-                        If IsNumber(Wert_GridValue) Then
+                        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Wert_GridValue) Then
                             .Wert_Double = CDbl_DE(Wert_GridValue.Replace(".", ",")) / 100
                         Else
                             .Wert_Double = Nothing
@@ -149,7 +149,7 @@ Partial Public Class FFHLRT_Bewertungen
 
                     Case BaseClasses.clsEnums.eFFHDataType.eKBSLRT_BewertungDB, BaseClasses.clsEnums.eFFHDataType.Fundangaben_Zeit
                         .Bewertung = CInt(Row.Cells("Bewertung_Grid").Value)
-                        If IsNumber(Wert_GridValue) Then
+                        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Wert_GridValue) Then
                             .Wert_Long = CLng(Wert_GridValue)
                         Else
                             .Wert_Long = Nothing
@@ -158,7 +158,7 @@ Partial Public Class FFHLRT_Bewertungen
 
                     Case BaseClasses.clsEnums.eFFHDataType.Fundangaben, BaseClasses.clsEnums.eFFHDataType.Fundangaben_Wert
                         .Bewertung = CInt(Row.Cells("Bewertung_Grid").Value)
-                        If IsNumber(Wert_GridValue) Then
+                        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Wert_GridValue) Then
                             .Wert_Double = CDbl_DE(Wert_GridValue.Replace(".", ","))
                         Else
                             .Wert_Double = Nothing
@@ -169,7 +169,7 @@ Partial Public Class FFHLRT_Bewertungen
                     ' expert rating.
                     Case BaseClasses.clsEnums.eFFHDataType.Prozent_Verbuschung, BaseClasses.clsEnums.eFFHDataType.Prozent_Deckung
                         .Bewertung = CInt(Row.Cells("Bewertung_Grid").Value)
-                        If IsNumber(Wert_GridValue) Then
+                        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Wert_GridValue) Then
                             .Wert_Double = CDbl_DE(Wert_GridValue.Replace(".", ",")) / 100
                         Else
                             .Wert_Double = Nothing
@@ -212,7 +212,7 @@ Partial Public Class FFHLRT_Bewertungen
                         Case BaseClasses.clsEnums.eFFHDataType.Fundangaben, BaseClasses.clsEnums.eFFHDataType.Fundangaben_Gradation, BaseClasses.clsEnums.eFFHDataType.Fundangaben_Individuen, BaseClasses.clsEnums.eFFHDataType.Fundangaben_Deckung, BaseClasses.clsEnums.eFFHDataType.Fundangaben_Biomasse, BaseClasses.clsEnums.eFFHDataType.Fundangaben_Wert
                             ' The value is rebuilt in display form with a comma decimal and a unit
                             ' suffix, e.g. 2.5 with Einheit "m" gives "2,5 m".
-                            If IsNumber(.Wert_Double) Then Row.Cells("Wert_DB").Value = .Wert_Double.ToString.Replace(".", ",")
+                            If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(.Wert_Double) Then Row.Cells("Wert_DB").Value = .Wert_Double.ToString.Replace(".", ",")
 
                             If NZ(Row.Cells("Einheit").Value, "").ToString.Trim <> "" Then
                                 Row.Cells("Wert_DB").Value = Row.Cells("Wert_DB").Value & " " & NZ(Row.Cells("Einheit").Value, "").ToString.Trim
@@ -221,10 +221,10 @@ Partial Public Class FFHLRT_Bewertungen
                         Case BaseClasses.clsEnums.eFFHDataType.Prozent_Verbuschung, BaseClasses.clsEnums.eFFHDataType.Prozent_BM, BaseClasses.clsEnums.eFFHDataType.Prozent_BM2, BaseClasses.clsEnums.eFFHDataType.Prozent_Gradation, BaseClasses.clsEnums.eFFHDataType.Prozent_Individuen, BaseClasses.clsEnums.eFFHDataType.Prozent_Deckung
                             ' Shown back as whole percent: 0.35 gives "35 %". CInt rounds half to
                             ' even, so 0.125 shows as "12 %".
-                            If IsNumber(.Wert_Double) Then Row.Cells("Wert_DB").Value = CInt(.Wert_Double * 100) & " %"
+                            If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(.Wert_Double) Then Row.Cells("Wert_DB").Value = CInt(.Wert_Double * 100) & " %"
 
                         Case BaseClasses.clsEnums.eFFHDataType.eKBSLRT_BewertungDB, BaseClasses.clsEnums.eFFHDataType.enumission_Is_for_ZeitToleranz, BaseClasses.clsEnums.eFFHDataType.enumission_Is_for_ProzentToleranz, BaseClasses.clsEnums.eFFHDataType.enumission_Is_for_GebietToleranz, BaseClasses.clsEnums.eFFHDataType.enumission_Is_for_XYToleranz, BaseClasses.clsEnums.eFFHDataType.Fundangaben_Zeit
-                            If IsNumber(.Wert_Long) Then Row.Cells("Wert_DB").Value = .Wert_Long
+                            If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(.Wert_Long) Then Row.Cells("Wert_DB").Value = .Wert_Long
                             If NZ(Row.Cells("Einheit").Value, "").ToString.Trim <> "" Then
                                 Row.Cells("Wert_DB").Value = Row.Cells("Wert_DB").Value & " " & NZ(Row.Cells("Einheit").Value, "").ToString.Trim
                             End If

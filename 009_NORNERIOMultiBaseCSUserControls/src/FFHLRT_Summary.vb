@@ -157,22 +157,22 @@ Public Class FFHLRT_Summary
         ' only returns the grouped value.
         strSQL.Append("SELECT MIN(tblFFHLRTBewertung.ID_LRT) AS ID_LRT, MIN(Jahr) AS Jahr, ")
         Select Case _App.Database.DBMS
-            Case eDBMS.SQLServer
+            Case eDBMS.eSQLServer
                 strSQL.Append("MIN(GUID_Ort) AS GUID_Ort, ")
-            Case eDBMS.Oracle
+            Case eDBMS.eOracle
                 strSQL.Append("MIN(GUID_Ort) AS GUID_Ort, ")
-            Case eDBMS.PostgreSQL
+            Case eDBMS.ePostGreSQL
                 ' PostgreSQL has no MIN for uuid, so the value is cast to varchar and back.
                 strSQL.Append("CAST(MIN(CAST(GUID_Ort AS varchar)) AS uuid) AS GUID_Ort, ")
         End Select
         strSQL.Append("COUNT(*) AS Anzahl FROM tblFFHLRTBewertung ")
         strSQL.Append("INNER JOIN tblFFHKBSLRT ON tblFFHLRTBewertung.ID_KBSLRT=tblFFHKBSLRT.ID_KBSLRT ")
         Select Case _App.Database.DBMS
-            Case eDBMS.SQLServer
+            Case eDBMS.eSQLServer
                 strSQL.Append("WHERE ISNULL(tblFFHKBSLRT.Flag_Deleted,0)=0 AND ")
-            Case eDBMS.Oracle
+            Case eDBMS.eOracle
                 strSQL.Append("WHERE NVL(tblFFHKBSLRT.Flag_Deleted,0)=0 AND ")
-            Case eDBMS.PostgreSQL
+            Case eDBMS.ePostGreSQL
                 strSQL.Append("WHERE COALESCE(tblFFHKBSLRT.Flag_Deleted,0)=0 AND ")
         End Select
         ' Assessments belonging to the groups whose IDs these four calls return are never counted.
@@ -182,13 +182,13 @@ Public Class FFHLRT_Summary
                       _App.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.K) & "," &
                       _App.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.E) & ") ")
         Select Case _App.Database.DBMS
-            Case eDBMS.SQLServer
+            Case eDBMS.eSQLServer
                 ' Only assessments with at least one filled value count. Numeric values count only
                 ' when they are neither null nor -1.
                 strSQL.Append("AND (ISNULL(Bewertung,0) > 0 OR ISNULL(Bewertung_Gutachterlich,0) > 0 OR ISNULL(Wert_String,'') <> '' OR ISNULL(CAST(Wert AS VARCHAR(MAX)),'') <> '' OR ISNULL(Wert_Long,-1) <> -1 OR ISNULL(Wert_Double,-1) <> -1) ")
-            Case eDBMS.Oracle
+            Case eDBMS.eOracle
                 strSQL.Append("AND (NVL(Bewertung,0) > 0 OR NVL(Bewertung_Gutachterlich,0) > 0 OR Wert_String <> '' OR Wert <> '' OR NVL(Wert_Long,-1) <> -1 OR NVL(Wert_Double,-1) <> -1) ")
-            Case eDBMS.PostgreSQL
+            Case eDBMS.ePostGreSQL
                 strSQL.Append("AND (COALESCE(Bewertung,0) > 0 OR COALESCE(Bewertung_Gutachterlich,0) > 0 OR COALESCE(Wert_String,'') <> '' OR COALESCE(Wert,'') <> '' OR COALESCE(Wert_Long,-1) <> -1 OR COALESCE(Wert_Double,-1) <> -1) ")
         End Select
 

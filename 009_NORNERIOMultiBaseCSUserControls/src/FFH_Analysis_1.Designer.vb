@@ -71,12 +71,12 @@ Partial Class FFH_Analysis_1
         Me.txtStartJahr.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtStartJahr.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtStartJahr.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtStartJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Weitere
+        Me.txtStartJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtStartJahr.ButtonImageUser = Nothing
         Me.txtStartJahr.ButtonTabStop = False
         Me.txtStartJahr.ButtonToolTip = ""
         Me.txtStartJahr.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtStartJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Keine
+        Me.txtStartJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtStartJahr.ContextMenuInt = Nothing
         Me.txtStartJahr.DisplayMember = ""
         Me.txtStartJahr.DisplayText = ""
@@ -123,7 +123,7 @@ Partial Class FFH_Analysis_1
         Me.txtStartJahr.TextColor = System.Drawing.Color.Black
         Me.txtStartJahr.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtStartJahr.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtStartJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.GanzeZahl
+        Me.txtStartJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtStartJahr.Value = ""
         Me.txtStartJahr.ValueMember = ""
         '
@@ -135,12 +135,12 @@ Partial Class FFH_Analysis_1
         Me.txtEndJahr.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtEndJahr.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtEndJahr.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtEndJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Weitere
+        Me.txtEndJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtEndJahr.ButtonImageUser = Nothing
         Me.txtEndJahr.ButtonTabStop = False
         Me.txtEndJahr.ButtonToolTip = ""
         Me.txtEndJahr.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtEndJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Keine
+        Me.txtEndJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtEndJahr.ContextMenuInt = Nothing
         Me.txtEndJahr.DisplayMember = ""
         Me.txtEndJahr.DisplayText = ""
@@ -187,7 +187,7 @@ Partial Class FFH_Analysis_1
         Me.txtEndJahr.TextColor = System.Drawing.Color.Black
         Me.txtEndJahr.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtEndJahr.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtEndJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.GanzeZahl
+        Me.txtEndJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtEndJahr.Value = ""
         Me.txtEndJahr.ValueMember = ""
         '

@@ -52,12 +52,12 @@ Partial Class FFH_Analysis_2
         Me.cboEndJahr.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboEndJahr.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboEndJahr.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboEndJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.cboEndJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboEndJahr.ButtonImageUser = Nothing
         Me.cboEndJahr.ButtonTabStop = False
         Me.cboEndJahr.ButtonToolTip = ""
         Me.cboEndJahr.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboEndJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ValueMember
+        Me.cboEndJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboEndJahr.ContextMenuInt = Nothing
         Me.cboEndJahr.DisplayMember = ""
         Me.cboEndJahr.DisplayText = ""
@@ -105,7 +105,7 @@ Partial Class FFH_Analysis_2
         Me.cboEndJahr.TextColor = System.Drawing.Color.Black
         Me.cboEndJahr.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboEndJahr.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboEndJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.IntegerComboBox
+        Me.cboEndJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.cboEndJahr.Value = ""
         Me.cboEndJahr.ValueMember = ""
         '
@@ -117,12 +117,12 @@ Partial Class FFH_Analysis_2
         Me.cboStartJahr.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboStartJahr.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboStartJahr.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboStartJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.cboStartJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboStartJahr.ButtonImageUser = Nothing
         Me.cboStartJahr.ButtonTabStop = False
         Me.cboStartJahr.ButtonToolTip = ""
         Me.cboStartJahr.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboStartJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ValueMember
+        Me.cboStartJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboStartJahr.ContextMenuInt = Nothing
         Me.cboStartJahr.DisplayMember = ""
         Me.cboStartJahr.DisplayText = ""
@@ -170,7 +170,7 @@ Partial Class FFH_Analysis_2
         Me.cboStartJahr.TextColor = System.Drawing.Color.Black
         Me.cboStartJahr.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboStartJahr.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboStartJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.IntegerComboBox
+        Me.cboStartJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.cboStartJahr.Value = ""
         Me.cboStartJahr.ValueMember = ""
         '

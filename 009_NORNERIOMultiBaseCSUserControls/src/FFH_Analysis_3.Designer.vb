@@ -66,12 +66,12 @@ Partial Class FFH_Analysis_3
         Me.cboJahr.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboJahr.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboJahr.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.cboJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboJahr.ButtonImageUser = Nothing
         Me.cboJahr.ButtonTabStop = False
         Me.cboJahr.ButtonToolTip = ""
         Me.cboJahr.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.IfEmpty
+        Me.cboJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboJahr.ContextMenuInt = Nothing
         Me.cboJahr.DisplayMember = ""
         Me.cboJahr.DisplayText = ""
@@ -119,7 +119,7 @@ Partial Class FFH_Analysis_3
         Me.cboJahr.TextColor = System.Drawing.Color.Black
         Me.cboJahr.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboJahr.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.cboJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboJahr.Value = ""
         Me.cboJahr.ValueMember = ""
         '
@@ -147,12 +147,12 @@ Partial Class FFH_Analysis_3
         Me.txtEndJahr.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtEndJahr.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtEndJahr.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtEndJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtEndJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtEndJahr.ButtonImageUser = Nothing
         Me.txtEndJahr.ButtonTabStop = False
         Me.txtEndJahr.ButtonToolTip = ""
         Me.txtEndJahr.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtEndJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.IfEmpty
+        Me.txtEndJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtEndJahr.ContextMenuInt = Nothing
         Me.txtEndJahr.DisplayMember = ""
         Me.txtEndJahr.DisplayText = ""
@@ -200,7 +200,7 @@ Partial Class FFH_Analysis_3
         Me.txtEndJahr.TextColor = System.Drawing.Color.Black
         Me.txtEndJahr.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtEndJahr.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtEndJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.txtEndJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.txtEndJahr.Value = ""
         Me.txtEndJahr.ValueMember = ""
         '
@@ -214,12 +214,12 @@ Partial Class FFH_Analysis_3
         Me.txtStartJahr.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtStartJahr.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtStartJahr.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtStartJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtStartJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtStartJahr.ButtonImageUser = Nothing
         Me.txtStartJahr.ButtonTabStop = False
         Me.txtStartJahr.ButtonToolTip = ""
         Me.txtStartJahr.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtStartJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.IfEmpty
+        Me.txtStartJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtStartJahr.ContextMenuInt = Nothing
         Me.txtStartJahr.DisplayMember = ""
         Me.txtStartJahr.DisplayText = ""
@@ -267,7 +267,7 @@ Partial Class FFH_Analysis_3
         Me.txtStartJahr.TextColor = System.Drawing.Color.Black
         Me.txtStartJahr.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtStartJahr.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtStartJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.txtStartJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.txtStartJahr.Value = ""
         Me.txtStartJahr.ValueMember = ""
         '
@@ -482,12 +482,12 @@ Partial Class FFH_Analysis_3
         Me.cboBundesland.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboBundesland.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboBundesland.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboBundesland.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.cboBundesland.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboBundesland.ButtonImageUser = Nothing
         Me.cboBundesland.ButtonTabStop = False
         Me.cboBundesland.ButtonToolTip = ""
         Me.cboBundesland.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboBundesland.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.IfEmpty
+        Me.cboBundesland.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboBundesland.ContextMenuInt = Nothing
         Me.cboBundesland.DisplayMember = ""
         Me.cboBundesland.DisplayText = ""
@@ -535,7 +535,7 @@ Partial Class FFH_Analysis_3
         Me.cboBundesland.TextColor = System.Drawing.Color.Black
         Me.cboBundesland.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboBundesland.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboBundesland.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.cboBundesland.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboBundesland.Value = ""
         Me.cboBundesland.ValueMember = ""
         '

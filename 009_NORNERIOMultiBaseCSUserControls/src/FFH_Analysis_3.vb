@@ -40,7 +40,7 @@ Public Class FFH_Analysis_3
         Get
             ' Returns the period end year stored as the item value, or 0 when nothing numeric is
             ' selected.
-            If clsGlobalFunctions.IsNumber(Me.cboJahr.Value) Then
+            If BaseClasses.clsGlobalFunctions.IsNumber(Me.cboJahr.Value) Then
                 Return CInt(Me.cboJahr.Value)
             Else
                 Return 0
@@ -216,7 +216,7 @@ Public Class FFH_Analysis_3
         If _IsLoading Then Exit Sub
 
         ' Only numeric values are saved, so a cleared box keeps the last stored period.
-        If clsGlobalFunctions.IsNumber(Me.cboJahr.Value) Then
+        If BaseClasses.clsGlobalFunctions.IsNumber(Me.cboJahr.Value) Then
             _App.NetObjects.Registry.Save34uAppSetting(_App.Version.AppTitle, "FFH_Analysis_3_Jahr", Me.cboJahr.Value)
         End If
     End Sub

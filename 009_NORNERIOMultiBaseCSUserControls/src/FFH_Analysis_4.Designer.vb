@@ -51,12 +51,12 @@ Partial Class FFH_Analysis_4
         Me.txtJahr.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtJahr.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtJahr.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtJahr.ButtonImageUser = Nothing
         Me.txtJahr.ButtonTabStop = False
         Me.txtJahr.ButtonToolTip = ""
         Me.txtJahr.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.List
+        Me.txtJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtJahr.ContextMenuInt = Nothing
         Me.txtJahr.DisplayMember = ""
         Me.txtJahr.DisplayText = ""

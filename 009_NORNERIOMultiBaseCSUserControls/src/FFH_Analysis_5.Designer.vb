@@ -42,12 +42,12 @@ Partial Class FFH_Analysis_5
         Me.cboOrt.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboOrt.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboOrt.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboOrt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.File
+        Me.cboOrt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboOrt.ButtonImageUser = Nothing
         Me.cboOrt.ButtonTabStop = False
         Me.cboOrt.ButtonToolTip = ""
         Me.cboOrt.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboOrt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.All
+        Me.cboOrt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboOrt.ContextMenuInt = Nothing
         Me.cboOrt.DisplayMember = ""
         Me.cboOrt.DisplayText = ""
@@ -95,7 +95,7 @@ Partial Class FFH_Analysis_5
         Me.cboOrt.TextColor = System.Drawing.Color.Black
         Me.cboOrt.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboOrt.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboOrt.Type = NORNERIO.Standard.Controls.Eingabe.eType.NormalCombo
+        Me.cboOrt.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.cboOrt.Value = ""
         Me.cboOrt.ValueMember = ""
         '
@@ -107,12 +107,12 @@ Partial Class FFH_Analysis_5
         Me.txtJahr.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtJahr.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtJahr.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.File
+        Me.txtJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtJahr.ButtonImageUser = Nothing
         Me.txtJahr.ButtonTabStop = False
         Me.txtJahr.ButtonToolTip = ""
         Me.txtJahr.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.All
+        Me.txtJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtJahr.ContextMenuInt = Nothing
         Me.txtJahr.DisplayMember = ""
         Me.txtJahr.DisplayText = ""
@@ -160,7 +160,7 @@ Partial Class FFH_Analysis_5
         Me.txtJahr.TextColor = System.Drawing.Color.Black
         Me.txtJahr.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtJahr.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.NormalNumber
+        Me.txtJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtJahr.Value = ""
         Me.txtJahr.ValueMember = ""
         '
@@ -180,12 +180,12 @@ Partial Class FFH_Analysis_5
         Me.cboTableModus.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboTableModus.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboTableModus.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboTableModus.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.File
+        Me.cboTableModus.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboTableModus.ButtonImageUser = Nothing
         Me.cboTableModus.ButtonTabStop = False
         Me.cboTableModus.ButtonToolTip = ""
         Me.cboTableModus.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboTableModus.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.All
+        Me.cboTableModus.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboTableModus.ContextMenuInt = Nothing
         Me.cboTableModus.DisplayMember = ""
         Me.cboTableModus.DisplayText = ""
@@ -233,7 +233,7 @@ Partial Class FFH_Analysis_5
         Me.cboTableModus.TextColor = System.Drawing.Color.Black
         Me.cboTableModus.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboTableModus.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboTableModus.Type = NORNERIO.Standard.Controls.Eingabe.eType.NormalCombo
+        Me.cboTableModus.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.cboTableModus.Value = ""
         Me.cboTableModus.ValueMember = ""
         '

@@ -43,12 +43,12 @@ Partial Class FFH_Analysis_8
         Me.cboJahr.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboJahr.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboJahr.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.cboJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboJahr.ButtonImageUser = Nothing
         Me.cboJahr.ButtonTabStop = False
         Me.cboJahr.ButtonToolTip = ""
         Me.cboJahr.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.None
+        Me.cboJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboJahr.ContextMenuInt = Nothing
         Me.cboJahr.DisplayMember = ""
         Me.cboJahr.DisplayText = ""
@@ -96,7 +96,7 @@ Partial Class FFH_Analysis_8
         Me.cboJahr.TextColor = System.Drawing.Color.Black
         Me.cboJahr.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboJahr.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.Ganzzahl
+        Me.cboJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.cboJahr.Value = ""
         Me.cboJahr.ValueMember = ""
         '
@@ -108,12 +108,12 @@ Partial Class FFH_Analysis_8
         Me.txtEndJahr.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtEndJahr.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtEndJahr.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtEndJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtEndJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtEndJahr.ButtonImageUser = Nothing
         Me.txtEndJahr.ButtonTabStop = False
         Me.txtEndJahr.ButtonToolTip = ""
         Me.txtEndJahr.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtEndJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.None
+        Me.txtEndJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtEndJahr.ContextMenuInt = Nothing
         Me.txtEndJahr.DisplayMember = ""
         Me.txtEndJahr.DisplayText = ""
@@ -161,7 +161,7 @@ Partial Class FFH_Analysis_8
         Me.txtEndJahr.TextColor = System.Drawing.Color.Black
         Me.txtEndJahr.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtEndJahr.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtEndJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.Ganzzahl
+        Me.txtEndJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtEndJahr.Value = ""
         Me.txtEndJahr.ValueMember = ""
         '
@@ -173,12 +173,12 @@ Partial Class FFH_Analysis_8
         Me.txtStartJahr.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtStartJahr.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtStartJahr.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtStartJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtStartJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtStartJahr.ButtonImageUser = Nothing
         Me.txtStartJahr.ButtonTabStop = False
         Me.txtStartJahr.ButtonToolTip = ""
         Me.txtStartJahr.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtStartJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.None
+        Me.txtStartJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtStartJahr.ContextMenuInt = Nothing
         Me.txtStartJahr.DisplayMember = ""
         Me.txtStartJahr.DisplayText = ""
@@ -226,7 +226,7 @@ Partial Class FFH_Analysis_8
         Me.txtStartJahr.TextColor = System.Drawing.Color.Black
         Me.txtStartJahr.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtStartJahr.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtStartJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.Ganzzahl
+        Me.txtStartJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtStartJahr.Value = ""
         Me.txtStartJahr.ValueMember = ""
         '

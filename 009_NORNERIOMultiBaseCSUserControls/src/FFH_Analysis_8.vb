@@ -92,7 +92,7 @@ Public Class FFH_Analysis_8
                     .Type = FilterTextBox.eType.Textfeld
                     .OwnerForm = ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.ffh_art, True,
-                                                                          0, AddInType:=BaseClasses.clsEnums.eAddInType.None, sDataFilter:=sDataFilter,
+                                                                          0, AddInType:=BaseClasses.clsEnums.eAddInType.Unbekannt, sDataFilter:=sDataFilter,
                                                                           StandartText:="- Alle Arten -"),
                               sDisplay,
                               _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.ffh_art), lRows)

@@ -60,7 +60,7 @@ Partial Class FFH_Analysis_9
         Me.cboEndJahr.ButtonTabStop = False
         Me.cboEndJahr.ButtonToolTip = ""
         Me.cboEndJahr.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboEndJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Combo
+        Me.cboEndJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboEndJahr.ContextMenuInt = Nothing
         Me.cboEndJahr.DisplayMember = ""
         Me.cboEndJahr.DisplayText = ""
@@ -108,7 +108,7 @@ Partial Class FFH_Analysis_9
         Me.cboEndJahr.TextColor = System.Drawing.Color.Black
         Me.cboEndJahr.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboEndJahr.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboEndJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.DBComboBox
+        Me.cboEndJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.cboEndJahr.Value = ""
         Me.cboEndJahr.ValueMember = ""
         '
@@ -127,7 +127,7 @@ Partial Class FFH_Analysis_9
         Me.cboStartJahr.ButtonTabStop = False
         Me.cboStartJahr.ButtonToolTip = ""
         Me.cboStartJahr.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboStartJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Combo
+        Me.cboStartJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboStartJahr.ContextMenuInt = Nothing
         Me.cboStartJahr.DisplayMember = ""
         Me.cboStartJahr.DisplayText = ""
@@ -175,7 +175,7 @@ Partial Class FFH_Analysis_9
         Me.cboStartJahr.TextColor = System.Drawing.Color.Black
         Me.cboStartJahr.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboStartJahr.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboStartJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.DBComboBox
+        Me.cboStartJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.cboStartJahr.Value = ""
         Me.cboStartJahr.ValueMember = ""
         '
@@ -256,7 +256,7 @@ Partial Class FFH_Analysis_9
         Me.cboModus.ButtonTabStop = False
         Me.cboModus.ButtonToolTip = ""
         Me.cboModus.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboModus.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Combo
+        Me.cboModus.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboModus.ContextMenuInt = Nothing
         Me.cboModus.DisplayMember = ""
         Me.cboModus.DisplayText = ""
@@ -304,7 +304,7 @@ Partial Class FFH_Analysis_9
         Me.cboModus.TextColor = System.Drawing.Color.Black
         Me.cboModus.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboModus.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboModus.Type = NORNERIO.Standard.Controls.Eingabe.eType.DBComboBox
+        Me.cboModus.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.cboModus.Value = ""
         Me.cboModus.ValueMember = ""
         '

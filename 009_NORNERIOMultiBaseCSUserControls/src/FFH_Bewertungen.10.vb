@@ -31,13 +31,13 @@ Partial Public Class FFH_Bewertungen
             .IsHeaderVisible = True
             .Text = _App.Version.AppTitle
             .HeaderText = "Bewertungsmerkmale übernehmen"
-            .Type = NORNERIO.Standard.Controls.Eingabe.eType.SingleSelection
+            .Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
             .ClearItems()
         End With
         SQL.Append("SELECT DISTINCT tblFFHBewertung.Jahr AS Jahr FROM tblFFHBewertung ")
         SQL.Append("LEFT OUTER JOIN tblFFHKBS ON tblFFHBewertung.ID_KBS = tblFFHKBS.ID_KBS ")
         SQL.Append("WHERE ")
-        SQL.Append("tblFFHKBS.ID_Art=" & ID_Art & " AND tblFFHBewertung.GUID_Ort=" & clsGlobalFunctions.FormatGUID(Me.GUID_Ort, _App.Database.OLEDBConnection, ",", True))
+        SQL.Append("tblFFHKBS.ID_Art=" & ID_Art & " AND tblFFHBewertung.GUID_Ort=" & BaseClasses.clsGlobalFunctions.FormatGUID(Me.GUID_Ort, _App.Database.OLEDBConnection, ",", True))
         ' Only criteria flagged for the current Bundesland, marked visible and belonging to
         ' project 1 count when looking for years with ratings.
         SQL.Append("AND tblFFHKBS.Flag_" & Application.System.Bundesland & "=1 ")

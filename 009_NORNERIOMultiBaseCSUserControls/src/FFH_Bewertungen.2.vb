@@ -70,7 +70,7 @@ Partial Public Class FFH_Bewertungen
         End Get
     End Property
 
-    Public ReadOnly Property Functions As clsFunctions
+    Public ReadOnly Property Functions As BaseClasses.clsFunctions
         Get
             Return _App.NetObjects.Functions
         End Get

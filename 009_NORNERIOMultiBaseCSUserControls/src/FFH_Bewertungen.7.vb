@@ -175,13 +175,13 @@ Partial Public Class FFH_Bewertungen
 
         Dim oColValue As Object = Nothing
 
-        oColValue = clsGlobalFunctions.NZ(oRow.Cells("ID_KBS").Value, "")
+        oColValue = BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("ID_KBS").Value, "")
 
         ' Checking IsNumber before the CType below stops a null or non-numeric ID_KBS cell from
         ' throwing a cast exception.
         If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(oColValue) = False Then Exit Sub
 
-        Dim ID_KBS As Integer = CType(clsGlobalFunctions.NZ(oRow.Cells("ID_KBS").Value, ""), Integer)
+        Dim ID_KBS As Integer = CType(BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("ID_KBS").Value, ""), Integer)
 
 
         Dim _KBSItem = New clsFFHKBSItem(Me._App, ID_KBS)
@@ -299,11 +299,11 @@ Partial Public Class FFH_Bewertungen
 
         Dim oColValue As Object = Nothing
 
-        oColValue = clsGlobalFunctions.NZ(oRow.Cells("ID_KBS").Value, "")
+        oColValue = BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("ID_KBS").Value, "")
 
         If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(oColValue) = False Then Exit Sub
 
-        Dim ID_KBS As Integer = CType(clsGlobalFunctions.NZ(oRow.Cells("ID_KBS").Value, ""), Integer)
+        Dim ID_KBS As Integer = CType(BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("ID_KBS").Value, ""), Integer)
 
 
         Dim _KBSItem = New clsFFHKBSItem(Me._App, ID_KBS)
@@ -363,8 +363,8 @@ Partial Public Class FFH_Bewertungen
 
             ' The assessment GUID row is added only when the grid row carries a non-empty
             ' GUID_Bewertung.
-            If clsGlobalFunctions.GUID_Empty(clsGlobalFunctions.NZ(oRow.Cells("GUID_Bewertung").Value, "").ToString) = False Then
-                .Items.Add("GUID_Bewertung", clsGlobalFunctions.FormatGUID_Std(CStr(clsGlobalFunctions.NZ(oRow.Cells("GUID_Bewertung").Value, ""))), True, "Merkmalsinformationen", "", True)
+            If BaseClasses.clsGlobalFunctions.GUID_Empty(BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("GUID_Bewertung").Value, "").ToString) = False Then
+                .Items.Add("GUID_Bewertung", BaseClasses.clsGlobalFunctions.FormatGUID_Std(CStr(BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("GUID_Bewertung").Value, ""))), True, "Merkmalsinformationen", "", True)
             End If
 
             .ShowCustomProperties = True
@@ -385,7 +385,7 @@ Partial Public Class FFH_Bewertungen
 
         sGUID_Bewertung = CType(oRow.Cells("GUID_Bewertung").Value, String)
 
-        If clsGlobalFunctions.GUID_Empty(sGUID_Bewertung) Then
+        If BaseClasses.clsGlobalFunctions.GUID_Empty(sGUID_Bewertung) Then
             Exit Sub
         End If
 
@@ -408,12 +408,12 @@ Partial Public Class FFH_Bewertungen
 
         ' A justification can be edited only after an expert deviation has been entered. A null
         ' cell counts as 0, meaning no deviation.
-        If clsGlobalFunctions.NZ(oRow.Cells("Bewertung_Gutachterlich_Grid").Value, 0) = 0 Then
+        If BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("Bewertung_Gutachterlich_Grid").Value, 0) = 0 Then
             Me._App.ShowMsgBox_Info("Es wurde bisher keine gutachterliche Abweichung für dieses Merkmal erfasst.")
             Exit Sub
         End If
 
-        Dim oFrmInput = New frmInputExt(Me._App.Version.AppTitle, "Begründung:", CType(clsGlobalFunctions.NZ(oRow.Cells("Gutachterlich_Begruendung_Grid").Value, ""), String))
+        Dim oFrmInput = New frmInputExt(Me._App.Version.AppTitle, "Begründung:", CType(BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("Gutachterlich_Begruendung_Grid").Value, ""), String))
 
         With oFrmInput
             .IsShowHeader = True
@@ -439,12 +439,12 @@ Partial Public Class FFH_Bewertungen
     Private Sub EditGutachterlichBegruendungGesamtbewertung(oRow As DataGridViewRow)
         If Me.CanEdit = False Then Exit Sub
 
-        If clsGlobalFunctions.NZ(oRow.Cells("Bewertung_Gutachterlich_Grid").Value, 0) = 0 Then
+        If BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("Bewertung_Gutachterlich_Grid").Value, 0) = 0 Then
             Me._App.ShowMsgBox_Info("Es wurde bisher keine gutachterliche Abweichung für diese Gesamtbewertung erfasst.")
             Exit Sub
         End If
 
-        Dim oFrmInput = New frmInputExt(Me._App.Version.AppTitle, "Begründung:", CType(clsGlobalFunctions.NZ(oRow.Cells("Gutachterlich_Begruendung_Grid").Value, ""), String))
+        Dim oFrmInput = New frmInputExt(Me._App.Version.AppTitle, "Begründung:", CType(BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("Gutachterlich_Begruendung_Grid").Value, ""), String))
 
 
         With oFrmInput
@@ -465,7 +465,7 @@ Partial Public Class FFH_Bewertungen
     Private Sub EditBemerkung(oRow As DataGridViewRow)
         If Me.CanEdit = False Then Exit Sub
 
-        Dim oFrmInput = New frmInputExt(Me._App.Version.AppTitle, "Bemerkung:", CType(clsGlobalFunctions.NZ(oRow.Cells("Bemerkung_Grid").Value, ""), String))
+        Dim oFrmInput = New frmInputExt(Me._App.Version.AppTitle, "Bemerkung:", CType(BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("Bemerkung_Grid").Value, ""), String))
 
         With oFrmInput
             .IsShowHeader = True
@@ -490,7 +490,7 @@ Partial Public Class FFH_Bewertungen
         ' Both the species and the survey area must be set. If either is missing, no window opens
         ' and the cursor is not changed.
         If Me.ID_Art = 0 Then Exit Sub
-        If clsGlobalFunctions.GUID_Empty(Me.GUID_Ort_UG) Then Exit Sub
+        If BaseClasses.clsGlobalFunctions.GUID_Empty(Me.GUID_Ort_UG) Then Exit Sub
 
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
 
@@ -512,7 +512,7 @@ Partial Public Class FFH_Bewertungen
         ' one is missing, the method returns before the wait cursor is set.
         If Me.ID_Art = 0 Then Exit Sub
         If Me.Jahr = 0 Then Exit Sub
-        If clsGlobalFunctions.GUID_Empty(Me.GUID_Ort_UG) Then Exit Sub
+        If BaseClasses.clsGlobalFunctions.GUID_Empty(Me.GUID_Ort_UG) Then Exit Sub
 
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
 
@@ -558,7 +558,7 @@ Partial Public Class FFH_Bewertungen
         ' must all be set.
         If Me.ID_Art = 0 Then Exit Sub
         If Me.Jahr = 0 Then Exit Sub
-        If clsGlobalFunctions.GUID_Empty(Me.GUID_Ort_UG) Then Exit Sub
+        If BaseClasses.clsGlobalFunctions.GUID_Empty(Me.GUID_Ort_UG) Then Exit Sub
 
 
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor

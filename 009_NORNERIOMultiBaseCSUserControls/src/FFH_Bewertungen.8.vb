@@ -201,7 +201,7 @@ Partial Public Class FFH_Bewertungen
                         ' Non-numeric input reverts both value and rating to the stored ones.
                         ' Empty input clears the rating only when a threshold is set. Valid input
                         ' gets its unit, so "12" with unit "m" becomes "12 m".
-                        If Not clsGlobalFunctions.IsNumber(Row.Cells("Wert_Grid").Value) AndAlso Row.Cells("Wert_Grid").Value.ToString.Trim <> "" Then
+                        If Not BaseClasses.clsGlobalFunctions.IsNumber(Row.Cells("Wert_Grid").Value) AndAlso Row.Cells("Wert_Grid").Value.ToString.Trim <> "" Then
                             Row.Cells("Wert_Grid").Value = Row.Cells("Wert_DB").Value
                             Row.Cells("Bewertung_Grid").Value = Row.Cells("Bewertung_DB").Value
                         ElseIf Row.Cells("Wert_Grid").Value.ToString.Trim = "" Then
@@ -214,7 +214,7 @@ Partial Public Class FFH_Bewertungen
                     ' For these types, bad input reverts only the value and never touches the
                     ' rating. Empty input is left as it is.
                     Case eFFHDataType.IntegerEnum, eFFHDataType.IntegerMultiEnum, eFFHDataType.BooleanEnum, eFFHDataType.RealEnum, eFFHDataType.RealMultiEnum, eFFHDataType.PercentEnum, eFFHDataType.IntegerRange, eFFHDataType.RealRange, eFFHDataType.IntegerList, eFFHDataType.RealList
-                        If Not clsGlobalFunctions.IsNumber(Row.Cells("Wert_Grid").Value) AndAlso Row.Cells("Wert_Grid").Value.ToString.Trim <> "" Then
+                        If Not BaseClasses.clsGlobalFunctions.IsNumber(Row.Cells("Wert_Grid").Value) AndAlso Row.Cells("Wert_Grid").Value.ToString.Trim <> "" Then
                             Row.Cells("Wert_Grid").Value = Row.Cells("Wert_DB").Value
                         ElseIf Row.Cells("Wert_Grid").Value.ToString.Trim <> "" Then
                             If NZ(Row.Cells("Einheit").Value, "").ToString.Trim <> "" Then
@@ -224,7 +224,7 @@ Partial Public Class FFH_Bewertungen
                     ' This type is stored as a percentage. Values from 0 to 100 get a " %" suffix,
                     ' and values outside that range revert to the stored value.
                     Case eFFHDataType.Boolean
-                        If Not clsGlobalFunctions.IsNumber(Row.Cells("Wert_Grid").Value) AndAlso Row.Cells("Wert_Grid").Value.ToString.Trim <> "" Then
+                        If Not BaseClasses.clsGlobalFunctions.IsNumber(Row.Cells("Wert_Grid").Value) AndAlso Row.Cells("Wert_Grid").Value.ToString.Trim <> "" Then
                             Row.Cells("Wert_Grid").Value = Row.Cells("Wert_DB").Value
                             Row.Cells("Bewertung_Grid").Value = Row.Cells("Bewertung_DB").Value
                         ElseIf Row.Cells("Wert_Grid").Value.ToString.Trim = "" Then
@@ -245,7 +245,7 @@ Partial Public Class FFH_Bewertungen
                     ' current rating.
                     Case eFFHDataType.Kx, eFFHDataType.K, eFFHDataType.b, eFFHDataType.BP, eFFHDataType.EQ
 
-                        If Not clsGlobalFunctions.IsNumber(Row.Cells("Wert_Grid").Value) AndAlso Row.Cells("Wert_Grid").Value.ToString.Trim <> "" Then
+                        If Not BaseClasses.clsGlobalFunctions.IsNumber(Row.Cells("Wert_Grid").Value) AndAlso Row.Cells("Wert_Grid").Value.ToString.Trim <> "" Then
                             Row.Cells("Wert_Grid").Value = Row.Cells("Wert_DB").Value
                         ElseIf Row.Cells("Wert_Grid").Value.ToString.Trim <> "" Then
                             If CInt(Row.Cells("Wert_Grid").Value) > 100 Then
@@ -367,7 +367,7 @@ Partial Public Class FFH_Bewertungen
     ''' eFFHDataType. Otherwise every key passes.
     ''' </summary>
     Private Sub TextBoxEditingControl_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
-        If Not clsGlobalFunctions.IsNumber(NZ(DataGrid_Bewertungen.CurrentCell.Tag, 0)) Then Exit Sub
+        If Not BaseClasses.clsGlobalFunctions.IsNumber(NZ(DataGrid_Bewertungen.CurrentCell.Tag, 0)) Then Exit Sub
         ' Backspace, Esc and Enter always pass, so editing, cancelling and committing keep
         ' working.
         If Asc(e.KeyChar) = 8 Then 'Backspace

@@ -252,7 +252,7 @@ Public Class FFH_Selector
 
     ReadOnly Property ID_Art As Integer
         Get
-            If IsNumber(txtArt.Value) = True Then
+            If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(txtArt.Value) = True Then
                 Return CInt(txtArt.Value)
             Else
                 Return 0
@@ -262,9 +262,9 @@ Public Class FFH_Selector
 
     ReadOnly Property Jahr As Integer
         Get
-            If IsNumber(txtJahr.Value) = True Then
+            If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(txtJahr.Value) = True Then
                 Return CInt(txtJahr.Value)
-            ElseIf IsNumber(txtJahr.Value.ToString.Replace("ZR", "")) = True Then
+            ElseIf NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(txtJahr.Value.ToString.Replace("ZR", "")) = True Then
                 Return CInt(txtJahr.Value.ToString.Replace("ZR", ""))
             Else
                 Return 0
@@ -450,9 +450,9 @@ Public Class FFH_Selector
         If sTag.Trim = "" Then
             iMenu = TryCast(sender, ToolStripMenuItem)
             If iMenu IsNot Nothing Then iTagID = iMenu.Tag
-            If IsNumber(iTagID) = False Then Exit Sub
+            If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(iTagID) = False Then Exit Sub
         Else
-            If IsNumber(sTag) = False Then Exit Sub
+            If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(sTag) = False Then Exit Sub
             iTagID = sTag
         End If
 
@@ -572,7 +572,7 @@ Public Class FFH_Selector
 
             sWhereClause = WhereClause_UG
             Select Case _App.Database.DBMS
-                Case Enums.eDBMS.Access
+                Case Enums.eDBMS.eAccess
 
                 Case Else
                     ' Non-Access databases take GUID literals in quotes instead of braces.
@@ -949,7 +949,7 @@ Public Class FFH_Selector
             End With
 
             Select Case _App.Database.DBMS
-                Case Enums.eDBMS.SQLServer
+                Case Enums.eDBMS.eSQLServer
                     sSQL = sSQL.Replace("{", "'").Replace("}", "'")
             End Select
 

@@ -162,9 +162,9 @@ Public Class FFH_Summary
         Select Case Application.Database.DBMS
             Case Standard.BaseClasses.Enums.eDBMS.SQL_Server
                 oSQL.Append("MIN(GUID_Ort) AS GUID_Ort, ")
-            Case Standard.BaseClasses.Enums.eDBMS.Oracle
+            Case Standard.BaseClasses.Enums.eDBMS.eOracle
                 oSQL.Append("MIN(GUID_Ort) AS GUID_Ort, ")
-            Case Standard.BaseClasses.Enums.eDBMS.PostgreSQL
+            Case Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                 ' PostgreSQL takes MIN over the text form and casts back to uuid. GUID_Ort is
                 ' grouped anyway, so MIN just returns the group's single value.
                 oSQL.Append("CAST(MIN(CAST(GUID_Ort AS varchar)) AS uuid) AS GUID_Ort, ")
@@ -175,9 +175,9 @@ Public Class FFH_Summary
         Select Case Application.Database.DBMS
             Case Standard.BaseClasses.Enums.eDBMS.SQL_Server
                 oSQL.Append("ISNULL(tblFFHKBS.Flag_Deleted,0)=0 AND ")
-            Case Standard.BaseClasses.Enums.eDBMS.Oracle
+            Case Standard.BaseClasses.Enums.eDBMS.eOracle
                 oSQL.Append("NVL(tblFFHKBS.Flag_Deleted,0)=0 AND ")
-            Case Standard.BaseClasses.Enums.eDBMS.PostgreSQL
+            Case Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                 oSQL.Append("COALESCE(tblFFHKBS.Flag_Deleted,0)=0 AND ")
         End Select
         oSQL.Append("NOT tblFFHBewertung.ID_KBS IN (" & Application.NetObjects.Functions.GetIDKBS(BaseClasses.clsEnums.eKBSGruppe.KBS_Begehung1) & "," &
@@ -190,9 +190,9 @@ Public Class FFH_Summary
         Select Case Application.Database.DBMS
             Case Standard.BaseClasses.Enums.eDBMS.SQL_Server
                 oSQL.Append("AND (ISNULL(Bewertung,0) > 0 OR ISNULL(Bewertung_Gutachterlich,0) > 0 OR ISNULL(Wert_String,'') <> '' OR ISNULL(CAST(Wert AS VARCHAR(MAX)),'') <> ''  OR ISNULL(Wert_Long,-1) <> -1 OR ISNULL(Wert_Double,-1) <> -1) ")
-            Case Standard.BaseClasses.Enums.eDBMS.Oracle
+            Case Standard.BaseClasses.Enums.eDBMS.eOracle
                 oSQL.Append("AND (NVL(Bewertung,0) > 0 OR NVL(Bewertung_Gutachterlich,0) > 0 OR Wert_String <> '' OR Wert <> '' OR NVL(Wert_Long,-1) <> -1 OR NVL(Wert_Double,-1) <> -1) ")
-            Case Standard.BaseClasses.Enums.eDBMS.PostgreSQL
+            Case Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                 oSQL.Append("AND (COALESCE(Bewertung,0) > 0 OR COALESCE(Bewertung_Gutachterlich,0) > 0 OR COALESCE(Wert_String,'') <> '' OR COALESCE(Wert,'') <> '' OR COALESCE(Wert_Long,-1) <> -1 OR COALESCE(Wert_Double,-1) <> -1) ")
         End Select
 

@@ -70,7 +70,7 @@ Partial Class FileManager
         Me.SimpleFilterBar.BackgroundColor = System.Drawing.SystemColors.Control
         Me.SimpleFilterBar.BindingSourceAdditionalFilter = ""
         Me.SimpleFilterBar.DataBaseFieldNames = CType(resources.GetObject("SimpleFilterBar.DataBaseFieldNames"), System.Collections.Generic.Dictionary(Of String, String))
-        Me.SimpleFilterBar.DBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.ACCESS
+        Me.SimpleFilterBar.DBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess
         Me.SimpleFilterBar.Dock = System.Windows.Forms.DockStyle.Fill
         Me.SimpleFilterBar.ExcludeColumns = CType(resources.GetObject("SimpleFilterBar.ExcludeColumns"), System.Collections.Generic.List(Of String))
         Me.SimpleFilterBar.FieldCaptions = CType(resources.GetObject("SimpleFilterBar.FieldCaptions"), System.Collections.Generic.Dictionary(Of String, String))
@@ -91,7 +91,7 @@ Partial Class FileManager
         Me.SimpleFilterBar.ShowFieldSelector = True
         Me.SimpleFilterBar.Size = New System.Drawing.Size(738, 100)
         Me.SimpleFilterBar.TabIndex = 21
-        Me.SimpleFilterBar.WildCardModus = NORNERIO.Standard.Controls.SimpleFilterBar.eWildCardModus.SternchenVorneUndHinten
+        Me.SimpleFilterBar.WildCardModus = NORNERIO.Standard.Controls.SimpleFilterBar.eWildCardModus.VornUndHinten
         '
         'PictureBox
         '
@@ -120,7 +120,7 @@ Partial Class FileManager
         Me.GridGroupingControl.ColumnMinWidth = 100
         Me.GridGroupingControl.Dock = System.Windows.Forms.DockStyle.Fill
         Me.GridGroupingControl.ExcludeColumns = CType(resources.GetObject("GridGroupingControl.ExcludeColumns"), System.Collections.Generic.List(Of String))
-        Me.GridGroupingControl.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.Alle
+        Me.GridGroupingControl.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.Extended
         Me.GridGroupingControl.HeaderTextColor = System.Drawing.Color.Black
         Me.GridGroupingControl.InternContextmenuOnHeaders_Enabled = False
         Me.GridGroupingControl.InternContextmenuOnHeaders_ShowColumnSchema = False
@@ -141,8 +141,8 @@ Partial Class FileManager
         Me.GridGroupingControl.IsUseGridLines = False
         Me.GridGroupingControl.IsUseInternColumnRemove = False
         Me.GridGroupingControl.IsUseInternColumnSelection = False
-        Me.GridGroupingControl.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.Standard
-        Me.GridGroupingControl.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.Standard
+        Me.GridGroupingControl.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.MicrosoftSansSerif
+        Me.GridGroupingControl.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.Medium
         Me.GridGroupingControl.Location = New System.Drawing.Point(0, 0)
         Me.GridGroupingControl.MaxRowsFilterBar = 50000
         Me.GridGroupingControl.MultiSelect = True
@@ -151,7 +151,7 @@ Partial Class FileManager
         Me.GridGroupingControl.RegistryType = ""
         Me.GridGroupingControl.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(221, Byte), Integer), CType(CType(252, Byte), Integer))
         Me.GridGroupingControl.SelectionTextColor = System.Drawing.Color.Black
-        Me.GridGroupingControl.ShowCurrentCellBorderBehavior = Syncfusion.Windows.Forms.Grid.GridShowCurrentCellBorder.HideFocus
+        Me.GridGroupingControl.ShowCurrentCellBorderBehavior = Syncfusion.Windows.Forms.Grid.GridShowCurrentCellBorder.HideAlways
         Me.GridGroupingControl.Size = New System.Drawing.Size(875, 436)
         Me.GridGroupingControl.StandardColumns = CType(resources.GetObject("GridGroupingControl.StandardColumns"), System.Collections.Generic.List(Of String))
         Me.GridGroupingControl.TabIndex = 6

@@ -864,7 +864,7 @@ Public Class FileManager
 	End Sub
 
 	Public Sub AddNewURL()
-		Dim File As clsFile
+		Dim File As BaseClasses.clsFile
 		Dim Form As frmInputExt
 		Dim FileName As String = ""
 		Dim FilePath As String = ""
@@ -894,7 +894,7 @@ Public Class FileManager
 			Return
 		End If
 
-		File = New clsFile(_App)
+		File = New BaseClasses.clsFile(_App)
 
 		If File Is Nothing Then Return
 
@@ -933,7 +933,7 @@ Public Class FileManager
 	End Sub
 
 	Private Sub UploadSelectedFilesNow()
-		Dim File As clsFile
+		Dim File As BaseClasses.clsFile
 		Dim Files As New List(Of String)
 
 		If Me.GUIDs_File.Count = 0 Then Return
@@ -975,7 +975,7 @@ Public Class FileManager
 				Continue For
 			End If
 
-			File = New clsFile(Application, FormatGUID_Std(GUID))
+			File = New BaseClasses.clsFile(Application, FormatGUID_Std(GUID))
 			frm.InfoText = File.FileName
 
 			'		anzeigen im ProgressForm
@@ -995,7 +995,7 @@ Public Class FileManager
 	End Sub
 
 	Private Sub DownloadSelectedFilesNow()
-		Dim File As clsFile
+		Dim File As BaseClasses.clsFile
 		Dim Files As New List(Of String)
 
 		If Me.GUIDs_File.Count = 0 Then Return
@@ -1035,7 +1035,7 @@ Public Class FileManager
 				Continue For
 			End If
 
-			File = New clsFile(Application, FormatGUID_Std(GUID))
+			File = New BaseClasses.clsFile(Application, FormatGUID_Std(GUID))
 			frm.InfoText = File.FileName
 
 			'		anzeigen im ProgressForm
@@ -1108,7 +1108,7 @@ Public Class FileManager
 	End Sub
 
 	Private Sub ShowSelectedFileThumb()
-		Dim File As clsFile
+		Dim File As BaseClasses.clsFile
 
 		If GUID_File = "" Then
 			Me.PictureBox.Image = Nothing
@@ -1118,7 +1118,7 @@ Public Class FileManager
 		End If
 
 
-		File = New clsFile(_App, GUID_File)
+		File = New BaseClasses.clsFile(_App, GUID_File)
 
 		If File Is Nothing Then
 			Me.PictureBox.Image = Nothing
@@ -1136,11 +1136,11 @@ Public Class FileManager
 	End Sub
 
 	Public Sub OpenSelectedFile()
-		Dim File As clsFile
+		Dim File As BaseClasses.clsFile
 
 		If GUID_File = "" Then Return
 
-		File = New clsFile(_App, GUID_File)
+		File = New BaseClasses.clsFile(_App, GUID_File)
 		If File Is Nothing Then Return
 
 		' The local copy in the document folder comes first. Otherwise the server URL is opened
@@ -1155,12 +1155,12 @@ Public Class FileManager
 	End Sub
 
 	Public Sub SaveSelectedFile()
-		Dim File As clsFile
+		Dim File As BaseClasses.clsFile
 		Dim FilePath As String
 
 		If GUID_File = "" Then Return
 
-		File = New clsFile(_App, GUID_File)
+		File = New BaseClasses.clsFile(_App, GUID_File)
 		If File Is Nothing Then Return
 
 		'	Prüfen, ob die Datei im Dokumentenverzeichnis angelegt ist
@@ -1189,7 +1189,7 @@ Public Class FileManager
 	Public Sub ReplaceSelectedFile()
 		Dim OpenFileDiaLoag As New OpenFileDialog
 		Dim FilePath As String
-		Dim File As clsFile
+		Dim File As BaseClasses.clsFile
 
 		If GUID_File = "" Then Return
 
@@ -1214,7 +1214,7 @@ Public Class FileManager
 			End If
 
 
-			File = New clsFile(_App, GUID_File)
+			File = New BaseClasses.clsFile(_App, GUID_File)
 
 			With File
 				.SetNewFile(OpenFileDiaLoag.FileName)
@@ -1234,7 +1234,7 @@ Public Class FileManager
 	Public Sub AddNewFiles()
 		Dim OpenFileDiaLoag As New OpenFileDialog
 		Dim FilePath As String
-		Dim File As clsFile
+		Dim File As BaseClasses.clsFile
 
 		' New files are copied into the document folder, so the call stops early if that folder is
 		' missing.
@@ -1262,7 +1262,7 @@ Public Class FileManager
 					Continue For
 				End If
 
-				File = New clsFile(_App)
+				File = New BaseClasses.clsFile(_App)
 
 				With File
 					.SetNewFile(FilePath)
@@ -1284,7 +1284,7 @@ Public Class FileManager
 	End Sub
 
 	Public Sub RemoveSelectedFiles()
-		Dim File As clsFile
+		Dim File As BaseClasses.clsFile
 		Dim MyGUIDs As List(Of String)
 
 		Me.Cursor = Windows.Forms.Cursors.WaitCursor
@@ -1311,7 +1311,7 @@ Public Class FileManager
 			' Each selected file is deleted on its own. The list is then reset and reloaded once
 			' after all deletions.
 			For Each GUID As String In MyGUIDs
-				File = New clsFile(_App, GUID)
+				File = New BaseClasses.clsFile(_App, GUID)
 				If File Is Nothing Then Continue For
 
 				File.Delete()

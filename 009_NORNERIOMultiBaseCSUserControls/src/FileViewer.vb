@@ -209,7 +209,7 @@ Public Class FileViewer
         _CanEdit = CanEdit
 
         ' An empty GUID clears the collection instead of loading files for it.
-        If clsGlobalFunctions.GUID_Empty(GUID_Parent) Then
+        If BaseClasses.clsGlobalFunctions.GUID_Empty(GUID_Parent) Then
             Files.Clear()
         Else
             Files.Set_GUID_Parent(_GUID_Parent)
@@ -228,7 +228,7 @@ Public Class FileViewer
 
         ' If the parent changed since the last load, the collection is reloaded for the new GUID.
         ' Otherwise the existing set is only refreshed.
-        If clsGlobalFunctions.GUID_Equal(GUID_Parent, Files.GUID_Parent) = False Then
+        If BaseClasses.clsGlobalFunctions.GUID_Equal(GUID_Parent, Files.GUID_Parent) = False Then
             Files.Set_GUID_Parent(GUID_Parent)
         Else
             Files.Refresh()
@@ -413,7 +413,7 @@ Public Class FileViewer
             If File.Exists(Datei) = False Then Continue For
 
             ' Dateien ohne Typ können nicht gespeichert werden.
-            If clsGlobalFunctions.GetMimeType(Datei).Trim = "" Then Continue For
+            If BaseClasses.clsGlobalFunctions.GetMimeType(Datei).Trim = "" Then Continue For
 
             oFile = New clsFile(_App)
             With oFile

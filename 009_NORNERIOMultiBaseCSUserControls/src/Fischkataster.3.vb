@@ -489,14 +489,14 @@ Partial Public Class Fischkataster
 
         val = _App.NetObjects.Registry.Get34uFormSetting(Application.Version.AppTitle, cRegistryName, "SplitterDistanceMain", intDefault_SplitterDistance_Main)
         ' A missing or non-numeric registry value falls back to the default of 300.
-        If IsNumber(val) = True Then
+        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(val) = True Then
             SplitterMain.SplitterDistance = val
         Else
             SplitterMain.SplitterDistance = intDefault_SplitterDistance_Main
         End If
 
         val = _App.NetObjects.Registry.Get34uFormSetting(Application.Version.AppTitle, cRegistryName, "SplitterDistanceTop", intDefault_SplitterDistance_Top)
-        If IsNumber(val) = True Then
+        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(val) = True Then
             ' The stored value is the width of the right-hand panel, not the splitter position.
             ' With a width of 1000 and a stored 300 the distance becomes 700, so the detail panel
             ' keeps 300 pixels however wide the control is.

@@ -217,9 +217,9 @@ Partial Public Class Fischkataster
     Public Function LoadAufnahme(ByVal GUID_Aufnahme As String) As Boolean
         If _App Is Nothing Then
             Return False
-        ElseIf clsGlobalFunctions.GUID_Empty(GUID_Aufnahme) Then
+        ElseIf BaseClasses.clsGlobalFunctions.GUID_Empty(GUID_Aufnahme) Then
             Return False
-        ElseIf clsGlobalFunctions.GUID_Equal(GUID_Aufnahme, _GUID_Aufnahme) Then
+        ElseIf BaseClasses.clsGlobalFunctions.GUID_Equal(GUID_Aufnahme, _GUID_Aufnahme) Then
             Return True
         Else
             Return LoadData(GUID_Aufnahme, False)
@@ -234,10 +234,10 @@ Partial Public Class Fischkataster
         If _App Is Nothing Then
             Return False
         Else
-            Dim GUID_Group As String = CStr(clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Group", "tblDaten", "GUID_Daten=" & clsGlobalFunctions.FormatGUID(GUID_Daten, _App.Database.OLEDBConnection, ",", True), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, False).ToString, ""))
-            If clsGlobalFunctions.GUID_Empty(GUID_Group) Then
+            Dim GUID_Group As String = CStr(BaseClasses.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Group", "tblDaten", "GUID_Daten=" & BaseClasses.clsGlobalFunctions.FormatGUID(GUID_Daten, _App.Database.OLEDBConnection, ",", True), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, False).ToString, ""))
+            If BaseClasses.clsGlobalFunctions.GUID_Empty(GUID_Group) Then
                 Return False
-            ElseIf clsGlobalFunctions.GUID_Equal(GUID_Group, _GUID_Aufnahme) Then
+            ElseIf BaseClasses.clsGlobalFunctions.GUID_Equal(GUID_Group, _GUID_Aufnahme) Then
                 Return True
             Else
                 Return LoadData(GUID_Group, False)
@@ -269,7 +269,7 @@ Partial Public Class Fischkataster
             _GUID_Aufnahme_Last = _GUID_Aufnahme
             _GUID_Aufnahme = GUID_Aufnahme
             ' An empty GUID, as passed by AddNewAufnahme, drops the held record object.
-            If clsGlobalFunctions.GUID_Empty(GUID_Aufnahme) Then _Aufnahme = Nothing
+            If BaseClasses.clsGlobalFunctions.GUID_Empty(GUID_Aufnahme) Then _Aufnahme = Nothing
             ' Layout is suspended while all fields and the list are refilled. AufnahmeChanged is
             ' raised only after both refreshes, so handlers see the new record's data.
             Me.SuspendLayout()
@@ -351,7 +351,7 @@ Partial Public Class Fischkataster
             ' _GUID_Ort is updated before Ort is read. The water name is only taken from Ort when
             ' the record has a location GUID.
             _GUID_Ort = Aufnahme.GUID_Ort
-            If clsGlobalFunctions.GUID_Empty(GUID_Ort) Then
+            If BaseClasses.clsGlobalFunctions.GUID_Empty(GUID_Ort) Then
                 txtGewaesser.Value = ""
             Else
                 txtGewaesser.Value = Ort.Ortsbezeichnung
@@ -386,7 +386,7 @@ Partial Public Class Fischkataster
             Value = Aufnahme.GUID_Beobachter
             ' The stored default observer is used only for a new record that has none yet. An
             ' existing record with an empty observer stays empty.
-            If clsGlobalFunctions.GUID_Empty(Value) AndAlso Aufnahme_IsNew Then Value = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "Default_Befischer", "")
+            If BaseClasses.clsGlobalFunctions.GUID_Empty(Value) AndAlso Aufnahme_IsNew Then Value = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "Default_Befischer", "")
             CheckCombo(txtBefischer, Value)
             txtWeitereBefischer.Value = Aufnahme.WeitereBeobachter.Trim
 
@@ -415,13 +415,13 @@ Partial Public Class Fischkataster
             If _Fundpunkt.X <> Aufnahme.xWGS84 Or _Fundpunkt.Y <> Aufnahme.yWGS84 Then _Fundpunkt.SetNewFundpunkt(Aufnahme.xWGS84, Aufnahme.yWGS84, 4326)
 
             'Toleranz
-            Value = CStr(clsGlobalFunctions.NZ(_Aufnahme.GetDataFromBeobachtungen("ID_Toleranz", ""), "0"))
+            Value = CStr(BaseClasses.clsGlobalFunctions.NZ(_Aufnahme.GetDataFromBeobachtungen("ID_Toleranz", ""), "0"))
             If Not Standard.BaseClasses.clsGlobalFunctions.IsNumber(Value) Then Value = "0"
             ID = CInt(Value)
             CheckCombo(txtToleranz, CStr(ID))
 
             'Nachweistyp
-            Value = CStr(clsGlobalFunctions.NZ(_Aufnahme.GetDataFromBeobachtungen("ID_Nachweistyp", "ID_Kategorie=2"), "0"))
+            Value = CStr(BaseClasses.clsGlobalFunctions.NZ(_Aufnahme.GetDataFromBeobachtungen("ID_Nachweistyp", "ID_Kategorie=2"), "0"))
             If Not Standard.BaseClasses.clsGlobalFunctions.IsNumber(Value) Then Value = "0"
             ' Unlike the fields above, these observation defaults depend on Aufnahme_HasData, not
             ' on Aufnahme_IsNew. That flag is set to False in LoadData, so after a load the stored
@@ -434,16 +434,16 @@ Partial Public Class Fischkataster
             CheckCombo(txtNachweistyp, CStr(ID))
 
             'Herkunft
-            Value = CStr(clsGlobalFunctions.NZ(_Aufnahme.GetDataFromBeobachtungen("GUID_Herkunft", ""), ""))
+            Value = CStr(BaseClasses.clsGlobalFunctions.NZ(_Aufnahme.GetDataFromBeobachtungen("GUID_Herkunft", ""), ""))
             ' Herkunft is a GUID rather than an ID. Anything that is not a GUID, from the data or
             ' from the registry, becomes an empty string.
-            If Not clsGlobalFunctions.IsGUID(Value) Then Value = ""
+            If Not BaseClasses.clsGlobalFunctions.IsGUID(Value) Then Value = ""
             If Value = "" AndAlso Not Aufnahme_HasData Then Value = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "Default_Herkunft", "")
-            If Not clsGlobalFunctions.IsGUID(Value) Then Value = ""
+            If Not BaseClasses.clsGlobalFunctions.IsGUID(Value) Then Value = ""
             CheckCombo(txtHerkunft, Value)
 
             'Herausgabe
-            Value = CStr(clsGlobalFunctions.NZ(_Aufnahme.GetDataFromBeobachtungen("ID_Herausgabegenauigkeit", ""), "0"))
+            Value = CStr(BaseClasses.clsGlobalFunctions.NZ(_Aufnahme.GetDataFromBeobachtungen("ID_Herausgabegenauigkeit", ""), "0"))
             If Not Standard.BaseClasses.clsGlobalFunctions.IsNumber(Value) Then Value = "0"
             If Value = "0" AndAlso Not Aufnahme_HasData Then Value = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "Default_Herausgabe", "0")
             If Not Standard.BaseClasses.clsGlobalFunctions.IsNumber(Value) Then Value = "0"
@@ -451,7 +451,7 @@ Partial Public Class Fischkataster
             CheckCombo(txtHerausgabe, CStr(ID))
 
             'Verwendung
-            Value = CStr(clsGlobalFunctions.NZ(_Aufnahme.GetDataFromBeobachtungen("ID_Verwendung", ""), "0"))
+            Value = CStr(BaseClasses.clsGlobalFunctions.NZ(_Aufnahme.GetDataFromBeobachtungen("ID_Verwendung", ""), "0"))
             If Not Standard.BaseClasses.clsGlobalFunctions.IsNumber(Value) Then Value = "0"
             If Value = "0" AndAlso Not Aufnahme_HasData Then Value = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "Default_Verwendung", "0")
             If Not Standard.BaseClasses.clsGlobalFunctions.IsNumber(Value) Then Value = "0"

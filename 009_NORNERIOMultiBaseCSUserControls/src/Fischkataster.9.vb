@@ -392,7 +392,7 @@ Partial Public Class Fischkataster
         ' ID_Qualitaet is held as a string and compared against enum values. The three listed
         ' qualities show red text, while all others keep the incoming colour.
         vID_Kategorie = NZ(vRecordRow.Item("ID_Qualitaet"), 0)
-        If IsNumber(vID_Kategorie) Then
+        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(vID_Kategorie) Then
             Select Case vID_Kategorie
                 Case clsEnums.eQualitaet.Negativ, clsEnums.eQualitaet.NichtkartiertAnaloggoarisch, clsEnums.eQualitaet.NichtKartiert
                     vColor = Color.Red
@@ -422,9 +422,9 @@ Partial Public Class Fischkataster
                     ' not mapped 20, AddIn 26 gives 6, all others -1. For example, an ordinary
                     ' record with category 1 gets index 0, and a negative one with category 2 gets
                     ' index 15. A non-numeric category sets no image.
-                    If IsNumber(vID_Kategorie) Then e.Style.ImageIndex = 13 + vID_Kategorie
+                    If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(vID_Kategorie) Then e.Style.ImageIndex = 13 + vID_Kategorie
                 ElseIf Application.NetObjects.Functions.IsNichtKartiert(vID_Art) Then
-                    If IsNumber(vID_Kategorie) Then e.Style.ImageIndex = 20 + vID_Kategorie
+                    If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(vID_Kategorie) Then e.Style.ImageIndex = 20 + vID_Kategorie
                 Else
                     ' vID_Art is reused here for ID_AddIn, so the case below tests the AddIn id,
                     ' not the species.
@@ -432,9 +432,9 @@ Partial Public Class Fischkataster
 
                     Select Case vID_Art
                         Case 26
-                            If IsNumber(vID_Kategorie) Then e.Style.ImageIndex = 6 + vID_Kategorie
+                            If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(vID_Kategorie) Then e.Style.ImageIndex = 6 + vID_Kategorie
                         Case Else
-                            If IsNumber(vID_Kategorie) Then e.Style.ImageIndex = -1 + vID_Kategorie
+                            If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(vID_Kategorie) Then e.Style.ImageIndex = -1 + vID_Kategorie
 
                     End Select
 

@@ -375,12 +375,12 @@ Partial Class Fischkataster
         Me.txtProbestellenID.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtProbestellenID.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtProbestellenID.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtProbestellenID.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Arrow
+        Me.txtProbestellenID.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtProbestellenID.ButtonImageUser = Nothing
         Me.txtProbestellenID.ButtonTabStop = False
         Me.txtProbestellenID.ButtonToolTip = ""
         Me.txtProbestellenID.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtProbestellenID.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.TextAnzeigen
+        Me.txtProbestellenID.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtProbestellenID.ContextMenuInt = Nothing
         Me.txtProbestellenID.DisplayMember = ""
         Me.txtProbestellenID.DisplayText = ""
@@ -429,7 +429,7 @@ Partial Class Fischkataster
         Me.txtProbestellenID.TextColor = System.Drawing.Color.Black
         Me.txtProbestellenID.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtProbestellenID.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtProbestellenID.Type = NORNERIO.Standard.Controls.Eingabe.eType.First
+        Me.txtProbestellenID.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtProbestellenID.Value = ""
         Me.txtProbestellenID.ValueMember = ""
         '
@@ -450,12 +450,12 @@ Partial Class Fischkataster
         Me.txtStreckenbreite.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtStreckenbreite.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtStreckenbreite.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtStreckenbreite.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Arrow
+        Me.txtStreckenbreite.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtStreckenbreite.ButtonImageUser = Nothing
         Me.txtStreckenbreite.ButtonTabStop = False
         Me.txtStreckenbreite.ButtonToolTip = ""
         Me.txtStreckenbreite.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtStreckenbreite.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.TextAnzeigen
+        Me.txtStreckenbreite.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtStreckenbreite.ContextMenuInt = Nothing
         Me.txtStreckenbreite.DisplayMember = ""
         Me.txtStreckenbreite.DisplayText = ""
@@ -504,7 +504,7 @@ Partial Class Fischkataster
         Me.txtStreckenbreite.TextColor = System.Drawing.Color.Black
         Me.txtStreckenbreite.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtStreckenbreite.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtStreckenbreite.Type = NORNERIO.Standard.Controls.Eingabe.eType.First
+        Me.txtStreckenbreite.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtStreckenbreite.Value = ""
         Me.txtStreckenbreite.ValueMember = ""
         '
@@ -651,12 +651,12 @@ Partial Class Fischkataster
         Me.txtAnlassSonstiges.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnlassSonstiges.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnlassSonstiges.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnlassSonstiges.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Arrow
+        Me.txtAnlassSonstiges.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnlassSonstiges.ButtonImageUser = Nothing
         Me.txtAnlassSonstiges.ButtonTabStop = False
         Me.txtAnlassSonstiges.ButtonToolTip = ""
         Me.txtAnlassSonstiges.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnlassSonstiges.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.TextAnzeigen
+        Me.txtAnlassSonstiges.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtAnlassSonstiges.ContextMenuInt = Nothing
         Me.txtAnlassSonstiges.DisplayMember = ""
         Me.txtAnlassSonstiges.DisplayText = ""
@@ -705,7 +705,7 @@ Partial Class Fischkataster
         Me.txtAnlassSonstiges.TextColor = System.Drawing.Color.Black
         Me.txtAnlassSonstiges.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnlassSonstiges.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnlassSonstiges.Type = NORNERIO.Standard.Controls.Eingabe.eType.First
+        Me.txtAnlassSonstiges.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnlassSonstiges.Value = ""
         Me.txtAnlassSonstiges.ValueMember = ""
         '
@@ -735,12 +735,12 @@ Partial Class Fischkataster
         Me.txtLagebeschreibung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtLagebeschreibung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtLagebeschreibung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtLagebeschreibung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Arrow
+        Me.txtLagebeschreibung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtLagebeschreibung.ButtonImageUser = Nothing
         Me.txtLagebeschreibung.ButtonTabStop = False
         Me.txtLagebeschreibung.ButtonToolTip = "Koordinate der Genehmigung"
         Me.txtLagebeschreibung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtLagebeschreibung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.TextAnzeigen
+        Me.txtLagebeschreibung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtLagebeschreibung.ContextMenuInt = Nothing
         Me.txtLagebeschreibung.DisplayMember = ""
         Me.txtLagebeschreibung.DisplayText = ""
@@ -789,7 +789,7 @@ Partial Class Fischkataster
         Me.txtLagebeschreibung.TextColor = System.Drawing.Color.Black
         Me.txtLagebeschreibung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtLagebeschreibung.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtLagebeschreibung.Type = NORNERIO.Standard.Controls.Eingabe.eType.First
+        Me.txtLagebeschreibung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtLagebeschreibung.Value = ""
         Me.txtLagebeschreibung.ValueMember = ""
         '
@@ -801,12 +801,12 @@ Partial Class Fischkataster
         Me.txtKoordinate.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtKoordinate.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtKoordinate.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtKoordinate.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Arrow
+        Me.txtKoordinate.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtKoordinate.ButtonImageUser = Nothing
         Me.txtKoordinate.ButtonTabStop = False
         Me.txtKoordinate.ButtonToolTip = "Koordinate der Befischung festlegen..."
         Me.txtKoordinate.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtKoordinate.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.TextAnzeigen
+        Me.txtKoordinate.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtKoordinate.ContextMenuInt = Nothing
         Me.txtKoordinate.DisplayMember = ""
         Me.txtKoordinate.DisplayText = ""
@@ -855,7 +855,7 @@ Partial Class Fischkataster
         Me.txtKoordinate.TextColor = System.Drawing.Color.Black
         Me.txtKoordinate.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtKoordinate.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtKoordinate.Type = NORNERIO.Standard.Controls.Eingabe.eType.First
+        Me.txtKoordinate.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtKoordinate.Value = ""
         Me.txtKoordinate.ValueMember = ""
         '
@@ -885,12 +885,12 @@ Partial Class Fischkataster
         Me.txtStreckenlaenge.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtStreckenlaenge.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtStreckenlaenge.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtStreckenlaenge.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Arrow
+        Me.txtStreckenlaenge.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtStreckenlaenge.ButtonImageUser = Nothing
         Me.txtStreckenlaenge.ButtonTabStop = False
         Me.txtStreckenlaenge.ButtonToolTip = ""
         Me.txtStreckenlaenge.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtStreckenlaenge.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.TextAnzeigen
+        Me.txtStreckenlaenge.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtStreckenlaenge.ContextMenuInt = Nothing
         Me.txtStreckenlaenge.DisplayMember = ""
         Me.txtStreckenlaenge.DisplayText = ""
@@ -939,7 +939,7 @@ Partial Class Fischkataster
         Me.txtStreckenlaenge.TextColor = System.Drawing.Color.Black
         Me.txtStreckenlaenge.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtStreckenlaenge.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtStreckenlaenge.Type = NORNERIO.Standard.Controls.Eingabe.eType.First
+        Me.txtStreckenlaenge.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtStreckenlaenge.Value = ""
         Me.txtStreckenlaenge.ValueMember = ""
         '
@@ -951,12 +951,12 @@ Partial Class Fischkataster
         Me.txtAbschnitt.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAbschnitt.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAbschnitt.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAbschnitt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Arrow
+        Me.txtAbschnitt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAbschnitt.ButtonImageUser = Nothing
         Me.txtAbschnitt.ButtonTabStop = False
         Me.txtAbschnitt.ButtonToolTip = ""
         Me.txtAbschnitt.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAbschnitt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.TextAnzeigen
+        Me.txtAbschnitt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtAbschnitt.ContextMenuInt = Nothing
         Me.txtAbschnitt.DisplayMember = ""
         Me.txtAbschnitt.DisplayText = ""
@@ -1005,7 +1005,7 @@ Partial Class Fischkataster
         Me.txtAbschnitt.TextColor = System.Drawing.Color.Black
         Me.txtAbschnitt.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAbschnitt.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAbschnitt.Type = NORNERIO.Standard.Controls.Eingabe.eType.First
+        Me.txtAbschnitt.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAbschnitt.Value = ""
         Me.txtAbschnitt.ValueMember = ""
         '
@@ -1017,12 +1017,12 @@ Partial Class Fischkataster
         Me.txtDatumGenehmigung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtDatumGenehmigung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtDatumGenehmigung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtDatumGenehmigung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Arrow
+        Me.txtDatumGenehmigung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtDatumGenehmigung.ButtonImageUser = Nothing
         Me.txtDatumGenehmigung.ButtonTabStop = False
         Me.txtDatumGenehmigung.ButtonToolTip = ""
         Me.txtDatumGenehmigung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtDatumGenehmigung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.TextAnzeigen
+        Me.txtDatumGenehmigung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtDatumGenehmigung.ContextMenuInt = Nothing
         Me.txtDatumGenehmigung.DisplayMember = ""
         Me.txtDatumGenehmigung.DisplayText = ""
@@ -1092,12 +1092,12 @@ Partial Class Fischkataster
         Me.txtAktenzeichen.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAktenzeichen.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAktenzeichen.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAktenzeichen.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Arrow
+        Me.txtAktenzeichen.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAktenzeichen.ButtonImageUser = Nothing
         Me.txtAktenzeichen.ButtonTabStop = False
         Me.txtAktenzeichen.ButtonToolTip = ""
         Me.txtAktenzeichen.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAktenzeichen.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.TextAnzeigen
+        Me.txtAktenzeichen.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtAktenzeichen.ContextMenuInt = Nothing
         Me.txtAktenzeichen.DisplayMember = ""
         Me.txtAktenzeichen.DisplayText = ""
@@ -1146,7 +1146,7 @@ Partial Class Fischkataster
         Me.txtAktenzeichen.TextColor = System.Drawing.Color.Black
         Me.txtAktenzeichen.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAktenzeichen.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAktenzeichen.Type = NORNERIO.Standard.Controls.Eingabe.eType.First
+        Me.txtAktenzeichen.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAktenzeichen.Value = ""
         Me.txtAktenzeichen.ValueMember = ""
         '
@@ -1185,12 +1185,12 @@ Partial Class Fischkataster
         Me.txtGewaesser.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtGewaesser.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtGewaesser.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtGewaesser.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Arrow
+        Me.txtGewaesser.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtGewaesser.ButtonImageUser = Nothing
         Me.txtGewaesser.ButtonTabStop = False
         Me.txtGewaesser.ButtonToolTip = "Gewässer auswählen"
         Me.txtGewaesser.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtGewaesser.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.TextAnzeigen
+        Me.txtGewaesser.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtGewaesser.ContextMenuInt = Nothing
         Me.txtGewaesser.DisplayMember = ""
         Me.txtGewaesser.DisplayText = ""
@@ -1239,7 +1239,7 @@ Partial Class Fischkataster
         Me.txtGewaesser.TextColor = System.Drawing.Color.Black
         Me.txtGewaesser.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtGewaesser.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtGewaesser.Type = NORNERIO.Standard.Controls.Eingabe.eType.First
+        Me.txtGewaesser.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtGewaesser.Value = ""
         Me.txtGewaesser.ValueMember = ""
         '
@@ -1885,12 +1885,12 @@ Partial Class Fischkataster
         Me.txtBemerkungen.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBemerkungen.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBemerkungen.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBemerkungen.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Arrow
+        Me.txtBemerkungen.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtBemerkungen.ButtonImageUser = Nothing
         Me.txtBemerkungen.ButtonTabStop = False
         Me.txtBemerkungen.ButtonToolTip = ""
         Me.txtBemerkungen.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBemerkungen.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.TextAnzeigen
+        Me.txtBemerkungen.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtBemerkungen.ContextMenuInt = Nothing
         Me.txtBemerkungen.DisplayMember = ""
         Me.txtBemerkungen.DisplayText = ""
@@ -1939,7 +1939,7 @@ Partial Class Fischkataster
         Me.txtBemerkungen.TextColor = System.Drawing.Color.Black
         Me.txtBemerkungen.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBemerkungen.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtBemerkungen.Type = NORNERIO.Standard.Controls.Eingabe.eType.First
+        Me.txtBemerkungen.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBemerkungen.Value = ""
         Me.txtBemerkungen.ValueMember = ""
         '
@@ -1969,12 +1969,12 @@ Partial Class Fischkataster
         Me.txtFangeffektivitaet.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtFangeffektivitaet.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtFangeffektivitaet.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtFangeffektivitaet.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Arrow
+        Me.txtFangeffektivitaet.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtFangeffektivitaet.ButtonImageUser = Nothing
         Me.txtFangeffektivitaet.ButtonTabStop = False
         Me.txtFangeffektivitaet.ButtonToolTip = ""
         Me.txtFangeffektivitaet.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtFangeffektivitaet.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.TextAnzeigen
+        Me.txtFangeffektivitaet.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtFangeffektivitaet.ContextMenuInt = Nothing
         Me.txtFangeffektivitaet.DisplayMember = ""
         Me.txtFangeffektivitaet.DisplayText = ""
@@ -2023,7 +2023,7 @@ Partial Class Fischkataster
         Me.txtFangeffektivitaet.TextColor = System.Drawing.Color.Black
         Me.txtFangeffektivitaet.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtFangeffektivitaet.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtFangeffektivitaet.Type = NORNERIO.Standard.Controls.Eingabe.eType.First
+        Me.txtFangeffektivitaet.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtFangeffektivitaet.Value = ""
         Me.txtFangeffektivitaet.ValueMember = ""
         '
@@ -2035,12 +2035,12 @@ Partial Class Fischkataster
         Me.txtDatumBefischung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtDatumBefischung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtDatumBefischung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtDatumBefischung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Arrow
+        Me.txtDatumBefischung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtDatumBefischung.ButtonImageUser = Nothing
         Me.txtDatumBefischung.ButtonTabStop = False
         Me.txtDatumBefischung.ButtonToolTip = ""
         Me.txtDatumBefischung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtDatumBefischung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.TextAnzeigen
+        Me.txtDatumBefischung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtDatumBefischung.ContextMenuInt = Nothing
         Me.txtDatumBefischung.DisplayMember = ""
         Me.txtDatumBefischung.DisplayText = ""
@@ -2110,12 +2110,12 @@ Partial Class Fischkataster
         Me.txtWeitereBefischer.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtWeitereBefischer.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtWeitereBefischer.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtWeitereBefischer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Arrow
+        Me.txtWeitereBefischer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtWeitereBefischer.ButtonImageUser = Nothing
         Me.txtWeitereBefischer.ButtonTabStop = False
         Me.txtWeitereBefischer.ButtonToolTip = ""
         Me.txtWeitereBefischer.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtWeitereBefischer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.TextAnzeigen
+        Me.txtWeitereBefischer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtWeitereBefischer.ContextMenuInt = Nothing
         Me.txtWeitereBefischer.DisplayMember = ""
         Me.txtWeitereBefischer.DisplayText = ""
@@ -2164,7 +2164,7 @@ Partial Class Fischkataster
         Me.txtWeitereBefischer.TextColor = System.Drawing.Color.Black
         Me.txtWeitereBefischer.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtWeitereBefischer.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtWeitereBefischer.Type = NORNERIO.Standard.Controls.Eingabe.eType.First
+        Me.txtWeitereBefischer.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtWeitereBefischer.Value = ""
         Me.txtWeitereBefischer.ValueMember = ""
         '
@@ -2203,12 +2203,12 @@ Partial Class Fischkataster
         Me.txtGeraet.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtGeraet.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtGeraet.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtGeraet.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Arrow
+        Me.txtGeraet.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtGeraet.ButtonImageUser = Nothing
         Me.txtGeraet.ButtonTabStop = False
         Me.txtGeraet.ButtonToolTip = ""
         Me.txtGeraet.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtGeraet.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.TextAnzeigen
+        Me.txtGeraet.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtGeraet.ContextMenuInt = Nothing
         Me.txtGeraet.DisplayMember = ""
         Me.txtGeraet.DisplayText = ""
@@ -2257,7 +2257,7 @@ Partial Class Fischkataster
         Me.txtGeraet.TextColor = System.Drawing.Color.Black
         Me.txtGeraet.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtGeraet.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtGeraet.Type = NORNERIO.Standard.Controls.Eingabe.eType.First
+        Me.txtGeraet.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtGeraet.Value = ""
         Me.txtGeraet.ValueMember = ""
         '
@@ -2416,7 +2416,7 @@ Partial Class Fischkataster
         Me.GridGroupingDaten.ColumnMinWidth = 100
         Me.GridGroupingDaten.Dock = System.Windows.Forms.DockStyle.Fill
         Me.GridGroupingDaten.ExcludeColumns = CType(resources.GetObject("GridGroupingDaten.ExcludeColumns"), System.Collections.Generic.List(Of String))
-        Me.GridGroupingDaten.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.Both
+        Me.GridGroupingDaten.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.Simple
         Me.GridGroupingDaten.HeaderTextColor = System.Drawing.Color.Black
         Me.GridGroupingDaten.InternContextmenuOnHeaders_Enabled = False
         Me.GridGroupingDaten.InternContextmenuOnHeaders_ShowColumnSchema = False
@@ -2437,8 +2437,8 @@ Partial Class Fischkataster
         Me.GridGroupingDaten.IsUseGridLines = False
         Me.GridGroupingDaten.IsUseInternColumnRemove = False
         Me.GridGroupingDaten.IsUseInternColumnSelection = False
-        Me.GridGroupingDaten.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.Small
-        Me.GridGroupingDaten.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.Small_16
+        Me.GridGroupingDaten.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.MicrosoftSansSerif
+        Me.GridGroupingDaten.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.Medium
         Me.GridGroupingDaten.Location = New System.Drawing.Point(0, 0)
         Me.GridGroupingDaten.MaxRowsFilterBar = 50000
         Me.GridGroupingDaten.MultiSelect = True

@@ -130,12 +130,12 @@ Partial Class Fischkataster_Standardwerte
         Me.txtGeraet.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtGeraet.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtGeraet.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtGeraet.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtGeraet.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtGeraet.ButtonImageUser = Nothing
         Me.txtGeraet.ButtonTabStop = False
         Me.txtGeraet.ButtonToolTip = ""
         Me.txtGeraet.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtGeraet.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.SingleItem
+        Me.txtGeraet.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtGeraet.ContextMenuInt = Nothing
         Me.txtGeraet.DisplayMember = ""
         Me.txtGeraet.DisplayText = ""
@@ -182,7 +182,7 @@ Partial Class Fischkataster_Standardwerte
         Me.txtGeraet.TextColor = System.Drawing.Color.Black
         Me.txtGeraet.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtGeraet.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtGeraet.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtGeraet.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtGeraet.Value = ""
         Me.txtGeraet.ValueMember = ""
         '

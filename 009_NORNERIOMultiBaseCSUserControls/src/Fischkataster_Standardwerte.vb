@@ -123,7 +123,7 @@ Public Class Fischkataster_Standardwerte
                     ' DropDownList and False values set in the designer.
                     .Type = FilterTextBox.eType.Editable
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.GUID_Herkunft, True, CInt(clsEnums.eSortMode.ByColorAndText), clsEnums.eAddInType.None, sFilter, ""), _
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.GUID_Herkunft, True, CInt(clsEnums.eSortMode.ByColorAndText), clsEnums.eAddInType.Unbekannt, sFilter, ""), _
                                   _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.GUID_Herkunft), _
                                   _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.GUID_Herkunft), _
                                   oColumnList)
@@ -161,7 +161,7 @@ Public Class Fischkataster_Standardwerte
                 With txtHerausgabe
                     .Type = FilterTextBox.eType.Editable
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.My_Config_23_Modul_2, True, CInt(clsEnums.eSortMode.ByColorAndText), clsEnums.eAddInType.None, "", ""), _
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.My_Config_23_Modul_2, True, CInt(clsEnums.eSortMode.ByColorAndText), clsEnums.eAddInType.Unbekannt, "", ""), _
                                   _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.My_Config_23_Modul_2), _
                                   _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.My_Config_23_Modul_2), _
                                   oColumnList)
@@ -194,7 +194,7 @@ Public Class Fischkataster_Standardwerte
                 With txtVerwendung
                     .Type = FilterTextBox.eType.Editable
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.My_Config_23_Modul_3, True, CInt(clsEnums.eSortMode.ByColorAndText), clsEnums.eAddInType.None, "", ""), _
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.My_Config_23_Modul_3, True, CInt(clsEnums.eSortMode.ByColorAndText), clsEnums.eAddInType.Unbekannt, "", ""), _
                                   _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.My_Config_23_Modul_3), _
                                   _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.My_Config_23_Modul_3), _
                                   oColumnList)
@@ -226,7 +226,7 @@ Public Class Fischkataster_Standardwerte
                 With txtNachweistyp
                     .Type = FilterTextBox.eType.Editable
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.My_Config_23_Modul_Nachweisart, True, CInt(clsEnums.eSortMode.ByColorAndText), clsEnums.eAddInType.None, "", ""), _
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.My_Config_23_Modul_Nachweisart, True, CInt(clsEnums.eSortMode.ByColorAndText), clsEnums.eAddInType.Unbekannt, "", ""), _
                                   _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.My_Config_23_Modul_Nachweisart), _
                                   _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.My_Config_23_Modul_Nachweisart), _
                                   oColumnList)
@@ -262,7 +262,7 @@ Public Class Fischkataster_Standardwerte
                 With txtBefischer
                     .Type = FilterTextBox.eType.Editable
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.VermArt_User_und_Behoerde, True, CInt(clsEnums.eSortMode.ByColorAndText), clsEnums.eAddInType.None, "", ""), _
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.VermArt_User_und_Behoerde, True, CInt(clsEnums.eSortMode.ByColorAndText), clsEnums.eAddInType.Unbekannt, "", ""), _
                                   _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.VermArt_User_und_Behoerde), _
                                   _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.VermArt_User_und_Behoerde), _
                                   oColumnList)
@@ -297,7 +297,7 @@ Public Class Fischkataster_Standardwerte
                     .OwnerForm = ParentForm
                     ' This list passes 0 as the sort mode, where the other lists pass
                     ' eSortMode.ByColorAndText.
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.indeEingabeGrafikUserControl_cmbGrafikeingabe_cmbTyp, True, 0, clsEnums.eAddInType.None, "", ""), _
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.indeEingabeGrafikUserControl_cmbGrafikeingabe_cmbTyp, True, 0, clsEnums.eAddInType.Unbekannt, "", ""), _
                                 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.indeEingabeGrafikUserControl_cmbGrafikeingabe_cmbTyp), _
                                 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.indeEingabeGrafikUserControl_cmbGrafikeingabe_cmbTyp), _
                                  oColumnList)

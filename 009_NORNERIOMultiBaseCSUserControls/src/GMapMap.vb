@@ -453,7 +453,7 @@ Public Class GMapMap
                 .IsHeaderVisible = True
                 .HeaderText = "Beschriftungsfeld auswählen"
                 .Value = ""
-                .Type = Standard.Controls.Eingabe.eType.Liste
+                .Type = Standard.Controls.Eingabe.eType.Textbox
             End With
 
             For Each FieldName As String In FieldNames
@@ -732,7 +732,7 @@ Public Class GMapMap
             .Title = _App.Version.AppTitle
             .IsHeaderVisible = True
             .HeaderText = "Maximale Zoomstufe"
-            .Type = Standard.Controls.Eingabe.eType.Liste
+            .Type = Standard.Controls.Eingabe.eType.Textbox
             .IsSorted = False
         End With
 
@@ -1080,7 +1080,7 @@ Public Class GMapMap
                     .IsHeaderVisible = True
                     .Text = Application.Version.AppTitle
                     .HeaderText = "Layer auswählen"
-                    .Type = Standard.Controls.Eingabe.eType.Liste
+                    .Type = Standard.Controls.Eingabe.eType.Textbox
                     .ClearItems()
                 End With
                 ' "-" is the "no selection" entry, and it is selected by default. Cancelling the

@@ -77,7 +77,7 @@ Public Class Gebiete_Data
       ' reloaded from that GUID.
       If _Ort Is Nothing Then
         _Ort = New clsOrt(_App, _GUID_Ort)
-      ElseIf clsGlobalFunctions.GUID_Equal(_Ort.GUID_Ort, _GUID_Ort) = False Then
+      ElseIf BaseClasses.clsGlobalFunctions.GUID_Equal(_Ort.GUID_Ort, _GUID_Ort) = False Then
         _Ort = New clsOrt(_App, _GUID_Ort)
       End If
       Return _Ort
@@ -298,7 +298,7 @@ Public Class Gebiete_Data
       ' An empty caretaker is shown as the formatted empty GUID so the combo has a value.
       ' Store_Zusatzdata writes an empty caretaker back when the combo holds
       ' System.Guid.Empty.ToString.
-      If _GUID_Betreuer.Trim = "" Then _GUID_Betreuer = clsGlobalFunctions.FormatGUID_Std(System.Guid.Empty.ToString)
+      If _GUID_Betreuer.Trim = "" Then _GUID_Betreuer = BaseClasses.clsGlobalFunctions.FormatGUID_Std(System.Guid.Empty.ToString)
       _ID_Gewaessertyp = Ort.ID_Gewaessertyp
       _ID_Kastentyp = Ort.ID_Kastentyp
       _ID_Landschaftstyp = Ort.ID_Landschaftstyp
@@ -604,7 +604,7 @@ Public Class Gebiete_Data
           SelectSQL = "SELECT ID_Ortstyp AS 'ID_Ortstyp',Ortstyp AS 'Ortstyp' FROM tblOrtstyp WHERE Flag_Visible IN (1,-1) AND NOT ID_Ortstyp IN (" & Notin.ToString & ") ORDER BY Ortstyp"
         End If
 
-        clsGlobalFunctions.ReplaceAsStatements(SelectSQL, _App.Database.OLEDBConnection)
+        BaseClasses.clsGlobalFunctions.ReplaceAsStatements(SelectSQL, _App.Database.OLEDBConnection)
         DataSet = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, SelectSQL, _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction)
 
         .KryptonManager = _App.System.KryptonManager

@@ -812,7 +812,7 @@ Public Class Gebiete_Details
         End If
 
         For Each iID In lDetails
-            strBereich = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Dataset_Details_Kategorie, CStr(iID), clsEnums.eSprache.Deutsch)
+            strBereich = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Dataset_Details_Kategorie, CStr(iID), clsEnums.eSprache.German)
             ' Collects each category once, compared trimmed and lower-cased. The SortedList orders
             ' the groups by that lowered key. Example: "Vegetation", "boden" and "Boden" give two
             ' groups, with "boden" first.
@@ -826,10 +826,10 @@ Public Class Gebiete_Details
             ' This second pass keeps the order of lDetails inside each category, so fields keep
             ' their configured order within a group.
             For Each iID In lDetails
-                strBereich = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Dataset_Details_Kategorie, CStr(iID), clsEnums.eSprache.Deutsch)
+                strBereich = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Dataset_Details_Kategorie, CStr(iID), clsEnums.eSprache.German)
                 If strBereich.Trim.ToLower = strCatKey.Trim.ToLower Then
 
-                    strKategorie = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Dataset_Details_Kriterium, CStr(iID), clsEnums.eSprache.Deutsch)
+                    strKategorie = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Dataset_Details_Kriterium, CStr(iID), clsEnums.eSprache.German)
                     strWert = Ort.Details.GetWertText(iID)
 
                     iIndex = PropertyGridEx.Items.Add(strKategorie, strWert, True, GetPraefix(strBereich), "", True)
@@ -1464,11 +1464,11 @@ Public Class Gebiete_Details
                 If strWert.Trim <> "" Then PropertyGridEx.Items.Add("Bemerkung", Ort.Bemerkung, True, strPraefix_Bemerkung, "", True)
 
                 'Betreuer
-                strWert = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.User_Prename_Surename, Ort.GUID_Betreuer, clsEnums.eSprache.Deutsch)
+                strWert = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.User_Prename_Surename, Ort.GUID_Betreuer, clsEnums.eSprache.German)
                 If strWert.Trim <> "" Then PropertyGridEx.Items.Add("Betreuer", strWert.Trim, True, strPraefix_Bemerkung, "", True)
 
                 'Gewässertyp
-                strWert = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Waters, CStr(Ort.ID_Gewaessertyp), clsEnums.eSprache.Deutsch)
+                strWert = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Waters, CStr(Ort.ID_Gewaessertyp), clsEnums.eSprache.German)
                 If strWert.Trim <> "" Then PropertyGridEx.Items.Add("Gewässertyp", strWert.Trim, True, strPraefix_Bemerkung, "", True)
 
                 'Gewaesser
@@ -1476,27 +1476,27 @@ Public Class Gebiete_Details
                 If strWert.Trim <> "" Then PropertyGridEx.Items.Add("Gewaesser", strWert.Trim, True, strPraefix_Bemerkung, "", True)
 
                 'Kastentyp
-                strWert = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Boxes, CStr(Ort.ID_Kastentyp), clsEnums.eSprache.Deutsch)
+                strWert = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Boxes, CStr(Ort.ID_Kastentyp), clsEnums.eSprache.German)
                 If strWert.Trim <> "" Then PropertyGridEx.Items.Add("Kastentyp", strWert.Trim, True, strPraefix_Bemerkung, "", True)
 
                 'Landschaftstyp
-                strWert = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.LandscapeTypes, CStr(Ort.ID_Landschaftstyp), clsEnums.eSprache.Deutsch)
+                strWert = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.LandscapeTypes, CStr(Ort.ID_Landschaftstyp), clsEnums.eSprache.German)
                 If strWert.Trim <> "" Then PropertyGridEx.Items.Add("Landschaftstyp", strWert.Trim, True, strPraefix_Bemerkung, "", True)
 
                 'Naturraum
-                strWert = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Dataset_Naturraum_Naturraum, CStr(Ort.ID_Naturraum), clsEnums.eSprache.Deutsch)
+                strWert = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Dataset_Naturraum_Naturraum, CStr(Ort.ID_Naturraum), clsEnums.eSprache.German)
                 If strWert.Trim <> "" Then PropertyGridEx.Items.Add("Naturraum", strWert.Trim, True, strPraefix_Bemerkung, "", True)
 
                 'Einzugsgebiet
-                strWert = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Dataset_Einzugsgebiet_Einzugsgebiet, CStr(Ort.ID_Einzugsgebiet), clsEnums.eSprache.Deutsch)
+                strWert = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Dataset_Einzugsgebiet_Einzugsgebiet, CStr(Ort.ID_Einzugsgebiet), clsEnums.eSprache.German)
                 If strWert.Trim <> "" Then PropertyGridEx.Items.Add("Einzugsgebiet", strWert.Trim, True, strPraefix_Bemerkung, "", True)
 
                 'OrtStatus
-                strWert = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.SiteStatus, CStr(Ort.ID_Status), clsEnums.eSprache.Deutsch)
+                strWert = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.SiteStatus, CStr(Ort.ID_Status), clsEnums.eSprache.German)
                 If strWert.Trim <> "" Then PropertyGridEx.Items.Add("Ortsstatus", strWert.Trim, True, strPraefix_Bemerkung, "", True)
 
 				'Biberrevierdetail
-				strWert = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Dataset_Biberrevierdetail_Biberrevierdetail, CStr(Ort.ID_Biberrevierdetail), clsEnums.eSprache.Deutsch)
+				strWert = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Dataset_Biberrevierdetail_Biberrevierdetail, CStr(Ort.ID_Biberrevierdetail), clsEnums.eSprache.German)
 				If strWert.Trim <> "" Then PropertyGridEx.Items.Add("Biberrevierdetail", strWert.Trim, True, strPraefix_Bemerkung, "", True)
 
 				strWert = ""

@@ -110,7 +110,7 @@ Partial Public Class Gebiete_List
                 ' Regionen: ID_Regionstyp: 3" leaves "3" after the prefix is removed, so the
                 ' place's regions are recalculated.
                 If sDB.StartsWith("Ermittle Regionen: ID_Regionstyp: ") Then
-                    If IsNumber(sDB.Replace("Ermittle Regionen: ID_Regionstyp: ", "")) Then
+                    If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(sDB.Replace("Ermittle Regionen: ID_Regionstyp: ", "")) Then
                         ' Recalculation happens inside text formatting, so it repeats each time
                         ' the grid asks for this cell's text while the marker stays in the field.
                         _App.NetObjects.Functions.UpdateRegionen(_App, rowData.ParentRecord)

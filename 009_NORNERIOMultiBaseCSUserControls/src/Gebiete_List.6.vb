@@ -30,7 +30,7 @@ Partial Public Class Gebiete_List
 
         ' Guards the CType below. Casting a non-numeric Tag to Integer would throw an
         ' InvalidCastException instead of ignoring the click.
-        If IsNumber(MenuID) = False Then
+        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(MenuID) = False Then
             Exit Sub
         End If
 

@@ -63,7 +63,7 @@ Partial Public Class Gebiete_List
         iBuffer = 0
         frm = New frmInput()
         With frm
-            .Type = Eingabe.eType.ComboBox
+            .Type = Eingabe.eType.DropDown
             .ClearItems()
             .AddItem(100, "100")
             .AddItem(250, "250")

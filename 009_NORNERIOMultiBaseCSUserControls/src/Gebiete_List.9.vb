@@ -75,7 +75,7 @@ Partial Public Class Gebiete_List
                         .SetDataSource(DSet.Tables(0), False, True)
                     End With
 
-                    FilterBar.HeaderDescription = clsGlobalFunctions.FormatTausendertrennzeichen(GridGroupingControl.Table.Records.Count) & " Datensätze"
+                    FilterBar.HeaderDescription = BaseClasses.clsGlobalFunctions.FormatTausendertrennzeichen(GridGroupingControl.Table.Records.Count) & " Datensätze"
 
                     ' ListLoaded is raised while the grid is still inside BeginUpdate. Column
                     ' changes made by handlers are therefore drawn in the single EndUpdate
@@ -180,7 +180,7 @@ Partial Public Class Gebiete_List
         RaiseEvent CellDoubleClick(Button, RowIndex, ColumnIndex, CellValue)
 
         If GridGroupingControl.TableDescriptor.Columns.Contains("GUID_Ort") Then
-            GUID_Ort = clsGlobalFunctions.FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(0).Record.GetData().Item("GUID_Ort").ToString)
+            GUID_Ort = BaseClasses.clsGlobalFunctions.FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(0).Record.GetData().Item("GUID_Ort").ToString)
 
             RaiseEvent EditOrt(GUID_Ort)
         End If
@@ -222,16 +222,16 @@ Partial Public Class Gebiete_List
                         ' Places in the export set always get icon 8, whatever their use or
                         ' geometry.
                         Case _GeometrieIconsField
-                            GUID = clsGlobalFunctions.NZ(GridRecord("GUID_Ort"), "").ToString
+                            GUID = BaseClasses.clsGlobalFunctions.NZ(GridRecord("GUID_Ort"), "").ToString
 
-                            If GUID.Trim <> "" AndAlso _App.GUID_Orte_Export.Contains(clsGlobalFunctions.FormatGUID_Std(GUID)) Then i = 8
+                            If GUID.Trim <> "" AndAlso _App.GUID_Orte_Export.Contains(BaseClasses.clsGlobalFunctions.FormatGUID_Std(GUID)) Then i = 8
 
                             If i = -1 Then
                                 ' ID_Verwendung -1 gives 0 and -2 gives 9. -3 picks from 9 to 13
                                 ' by geometry type; any other value picks from 0 to 4. For
                                 ' "unbekannt", a nonzero Flag_Group counts as true: it picks 9 or
                                 ' 0, otherwise 13 or 4.
-                                Select Case clsGlobalFunctions.NZ(GridRecord("ID_Verwendung"), 0)
+                                Select Case BaseClasses.clsGlobalFunctions.NZ(GridRecord("ID_Verwendung"), 0)
                                     Case -1
                                         i = 0
                                     Case -2
@@ -314,9 +314,9 @@ Partial Public Class Gebiete_List
 
             For i = 0 To GUIDs_Ort.Count - 1
                 If Trim(sWhereClause.ToString) = "" Then
-                    sWhereClause.Append(clsGlobalFunctions.FormatGUID(GUIDs_Ort(i), _App.Database.OLEDBConnection, ","))
+                    sWhereClause.Append(BaseClasses.clsGlobalFunctions.FormatGUID(GUIDs_Ort(i), _App.Database.OLEDBConnection, ","))
                 Else
-                    sWhereClause.Append("," & clsGlobalFunctions.FormatGUID(GUIDs_Ort(i), _App.Database.OLEDBConnection, ","))
+                    sWhereClause.Append("," & BaseClasses.clsGlobalFunctions.FormatGUID(GUIDs_Ort(i), _App.Database.OLEDBConnection, ","))
                 End If
 
                 ' A batch is sent once the IN list exceeds MaxQueryLength, or at the last GUID.
@@ -334,7 +334,7 @@ Partial Public Class Gebiete_List
                     If DataSet.Tables(0).Rows.Count = 0 Then Continue For
 
                     For Each DRow As DataRow In DataSet.Tables(0).Rows
-                        sGUID_Main = clsGlobalFunctions.FormatGUID_Std(clsGlobalFunctions.NZ(DRow("GUID_Ort"), "").ToString)
+                        sGUID_Main = BaseClasses.clsGlobalFunctions.FormatGUID_Std(BaseClasses.clsGlobalFunctions.NZ(DRow("GUID_Ort"), "").ToString)
                         ' A negative index means the place is not in the grid, so its row is
                         ' skipped.
                         RecordIndex = GetRecordIndex(sGUID_Main)
@@ -354,7 +354,7 @@ Partial Public Class Gebiete_List
                             If GridGroupingControl.TableDescriptor.Columns.Contains("Exportmarkierung") Then
                                 ' The export marker is recomputed from the in-memory export set,
                                 ' not taken from the database.
-                                Record.SetValue(GridGroupingControl.Column_DataBaseFieldName("Exportmarkierung"), _App.GUID_Orte_Export.Contains(clsGlobalFunctions.FormatGUID_Std(sGUID_Main)))
+                                Record.SetValue(GridGroupingControl.Column_DataBaseFieldName("Exportmarkierung"), _App.GUID_Orte_Export.Contains(BaseClasses.clsGlobalFunctions.FormatGUID_Std(sGUID_Main)))
                             End If
                         End If
                     Next

@@ -64,7 +64,7 @@ Public Class Gebiete_Ortstypen
         Get
             If Ort Is Nothing Then Return False
             ' A site with an empty GUID has not been saved yet, so its types cannot be edited.
-            If clsGlobalFunctions.GUID_Empty(Ort.GUID_Ort) Then Return False
+            If BaseClasses.clsGlobalFunctions.GUID_Empty(Ort.GUID_Ort) Then Return False
 
             Return Ort.CanEdit("")
         End Get
@@ -176,7 +176,7 @@ Public Class Gebiete_Ortstypen
         Dim sSQL As String = ""
         Dim SB1 As New Text.StringBuilder
         Dim SB2 As New Text.StringBuilder
-        Dim L As New Forms.frmListSearch("", "")
+        Dim L As New frmListSearch("", "")
 
         'Prüfen, ob bearbeitet werden darf
         If Not CanEdit() Then
@@ -184,7 +184,7 @@ Public Class Gebiete_Ortstypen
         End If
 
         If Ort Is Nothing Then Return
-        If clsGlobalFunctions.GUID_Empty(Ort.GUID_Ort) Then
+        If BaseClasses.clsGlobalFunctions.GUID_Empty(Ort.GUID_Ort) Then
             System.Windows.Forms.MessageBox.Show("Dieser Ort wurde noch nicht gespeichert." & vbCrLf & "Sie müssen den Ort zunächst speichern, bevor Sie Änderungen an den Ortstypen vornehmen können.",
                                                  Me._App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Return
@@ -227,7 +227,7 @@ Public Class Gebiete_Ortstypen
             If SB1.ToString.Trim <> "" Then SB2.Append("AND NOT ID_Ortstyp IN (" & SB1.ToString & ") ")
             SB2.Append("ORDER BY Ortstyp")
             sSQL = SB2.ToString
-            clsGlobalFunctions.ReplaceAsStatements(sSQL, _App.Database.OLEDBConnection)
+            BaseClasses.clsGlobalFunctions.ReplaceAsStatements(sSQL, _App.Database.OLEDBConnection)
             data = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, sSQL, _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 
             .Datatable = data.Tables(0)
@@ -268,7 +268,7 @@ Public Class Gebiete_Ortstypen
 
         If Ort Is Nothing Then Return
         If DataGrid_Ortstypen.SelectedRows.Count = 0 Then Return
-        If clsGlobalFunctions.GUID_Empty(Ort.GUID_Ort) Then Return
+        If BaseClasses.clsGlobalFunctions.GUID_Empty(Ort.GUID_Ort) Then Return
 
         ' The prompt wording depends on how many rows are selected.
         Select Case DataGrid_Ortstypen.SelectedRows.Count
@@ -306,7 +306,7 @@ Public Class Gebiete_Ortstypen
         End If
 
         If Ort Is Nothing Then Return
-        If clsGlobalFunctions.GUID_Empty(Ort.GUID_Ort) Then Return
+        If BaseClasses.clsGlobalFunctions.GUID_Empty(Ort.GUID_Ort) Then Return
 
         ' A count of 0 falls into Case Else and shows the "all" prompt.
         Select Case Ort.Mapping_Ortstypen_Count

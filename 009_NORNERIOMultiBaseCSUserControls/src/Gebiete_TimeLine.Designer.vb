@@ -62,7 +62,7 @@ Partial Class Gebiete_TimeLine
         Me.GridGroupingEx.ColumnMinWidth = 100
         Me.GridGroupingEx.Dock = System.Windows.Forms.DockStyle.Fill
         Me.GridGroupingEx.ExcludeColumns = CType(resources.GetObject("GridGroupingEx.ExcludeColumns"), System.Collections.Generic.List(Of String))
-        Me.GridGroupingEx.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.TopmostInvisible
+        Me.GridGroupingEx.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.Simple
         Me.GridGroupingEx.InternContextmenuOnHeaders_Enabled = False
         Me.GridGroupingEx.InternContextmenuOnHeaders_ShowColumnSchema = False
         Me.GridGroupingEx.InternContextmenuOnHeaders_ShowColumnSelector = False
@@ -82,8 +82,8 @@ Partial Class Gebiete_TimeLine
         Me.GridGroupingEx.IsUseGridLines = False
         Me.GridGroupingEx.IsUseInternColumnRemove = False
         Me.GridGroupingEx.IsUseInternColumnSelection = False
-        Me.GridGroupingEx.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.Bold
-        Me.GridGroupingEx.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.Zoom125
+        Me.GridGroupingEx.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.MicrosoftSansSerif
+        Me.GridGroupingEx.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.Medium
         Me.GridGroupingEx.Location = New System.Drawing.Point(0, 31)
         Me.GridGroupingEx.MaxRowsFilterBar = 50000
         Me.GridGroupingEx.MultiSelect = True
@@ -91,7 +91,7 @@ Partial Class Gebiete_TimeLine
         Me.GridGroupingEx.RegistryName = ""
         Me.GridGroupingEx.RegistryType = ""
         Me.GridGroupingEx.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(221, Byte), Integer), CType(CType(252, Byte), Integer))
-        Me.GridGroupingEx.ShowCurrentCellBorderBehavior = Syncfusion.Windows.Forms.Grid.GridShowCurrentCellBorder.HideKeyboard
+        Me.GridGroupingEx.ShowCurrentCellBorderBehavior = Syncfusion.Windows.Forms.Grid.GridShowCurrentCellBorder.WhenGridActive
         Me.GridGroupingEx.Size = New System.Drawing.Size(633, 400)
         Me.GridGroupingEx.StandardColumns = CType(resources.GetObject("GridGroupingEx.StandardColumns"), System.Collections.Generic.List(Of String))
         Me.GridGroupingEx.TabIndex = 1

@@ -47,7 +47,7 @@ Partial Public Class Gebiete_Tree
                 ' The GUID is brought into the standard form before comparing because the fixed
                 ' GUID literals are written in that form. A GUID in any other format would not
                 ' match them.
-                s = clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
+                s = BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
 
                 Select Case s
                     ' Nothing is done for these six fixed GUIDs; the empty Case swallows the click
@@ -66,7 +66,7 @@ Partial Public Class Gebiete_Tree
                 Dim objTag = trvGebiete.SelectedNode.Tag
                 Dim defOrt As Tag_Ortsdaten = CType(objTag, Tag_Ortsdaten)
 
-                s = clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
+                s = BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
 
                 Select Case s
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
@@ -82,7 +82,7 @@ Partial Public Class Gebiete_Tree
                 Dim objTag = trvGebiete.SelectedNode.Tag
                 Dim defOrt As Tag_Ortsdaten = CType(objTag, Tag_Ortsdaten)
 
-                s = clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
+                s = BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
 
                 Select Case s
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
@@ -98,7 +98,7 @@ Partial Public Class Gebiete_Tree
                 Dim objTag = trvGebiete.SelectedNode.Tag
                 Dim defOrt As Tag_Ortsdaten = CType(objTag, Tag_Ortsdaten)
 
-                s = clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
+                s = BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
 
                 Select Case s
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
@@ -106,7 +106,7 @@ Partial Public Class Gebiete_Tree
                     Case Else
                         ' The permission check runs only after the fixed-GUID filter and before
                         ' any write. A refusal exits without changing the node.
-                        If Me.IsItemGranted(clsGlobalFunctions.FormatGUID_Std(s), True) = False Then Exit Sub
+                        If Me.IsItemGranted(BaseClasses.clsGlobalFunctions.FormatGUID_Std(s), True) = False Then Exit Sub
 
                         Dim guids As New List(Of String) From {s}
 
@@ -148,13 +148,13 @@ Partial Public Class Gebiete_Tree
                 Dim objTag = trvGebiete.SelectedNode.Tag
                 Dim defOrt As Tag_Ortsdaten = CType(objTag, Tag_Ortsdaten)
 
-                s = clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
+                s = BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
 
                 Select Case s
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
 
                     Case Else
-                        If Me.IsItemGranted(clsGlobalFunctions.FormatGUID_Std(s), True) = False Then Exit Sub
+                        If Me.IsItemGranted(BaseClasses.clsGlobalFunctions.FormatGUID_Std(s), True) = False Then Exit Sub
 
                         Dim guids As New List(Of String) From {s}
 
@@ -188,7 +188,7 @@ Partial Public Class Gebiete_Tree
                 Dim objTag = trvGebiete.SelectedNode.Tag
                 Dim defOrt As Tag_Ortsdaten = CType(objTag, Tag_Ortsdaten)
 
-                s = clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
+                s = BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
 
                 ' This item has no fixed-GUID filter and no permission check here, so
                 ' CleanUpFFHOrte receives the GUID of whichever node is selected.
@@ -200,13 +200,13 @@ Partial Public Class Gebiete_Tree
                 Dim objTag = trvGebiete.SelectedNode.Tag
                 Dim defOrt As Tag_Ortsdaten = CType(objTag, Tag_Ortsdaten)
 
-                s = clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
+                s = BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
 
                 Select Case s
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
 
                     Case Else
-                        If Me.IsItemGranted(clsGlobalFunctions.FormatGUID_Std(s), True) = False Then Exit Sub
+                        If Me.IsItemGranted(BaseClasses.clsGlobalFunctions.FormatGUID_Std(s), True) = False Then Exit Sub
 
                         Dim guids As New List(Of String) From {s}
 
@@ -240,13 +240,13 @@ Partial Public Class Gebiete_Tree
                 Dim objTag = trvGebiete.SelectedNode.Tag
                 Dim defOrt As Tag_Ortsdaten = CType(objTag, Tag_Ortsdaten)
 
-                s = clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
+                s = BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
 
                 Select Case s
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
 
                     Case Else
-                        If Me.IsItemGranted(clsGlobalFunctions.FormatGUID_Std(s), True) = False Then Exit Sub
+                        If Me.IsItemGranted(BaseClasses.clsGlobalFunctions.FormatGUID_Std(s), True) = False Then Exit Sub
 
                         Dim guids As New List(Of String) From {s}
 
@@ -279,7 +279,7 @@ Partial Public Class Gebiete_Tree
                 Dim objTag = trvGebiete.SelectedNode.Tag
                 Dim defOrt As Tag_Ortsdaten = CType(objTag, Tag_Ortsdaten)
 
-                s = clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
+                s = BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
 
                 Select Case s
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
@@ -295,7 +295,7 @@ Partial Public Class Gebiete_Tree
                 Dim objTag = trvGebiete.SelectedNode.Tag
                 Dim defOrt As Tag_Ortsdaten = CType(objTag, Tag_Ortsdaten)
 
-                s = clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
+                s = BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
 
                 Select Case s
                     ' Imports exclude only two of the fixed GUIDs. The other four fixed nodes may
@@ -315,7 +315,7 @@ Partial Public Class Gebiete_Tree
                 Dim objTag = trvGebiete.SelectedNode.Tag
                 Dim defOrt As Tag_Ortsdaten = CType(objTag, Tag_Ortsdaten)
 
-                s = clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
+                s = BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
 
                 Select Case s
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}"
@@ -333,7 +333,7 @@ Partial Public Class Gebiete_Tree
                 Dim objTag = trvGebiete.SelectedNode.Tag
                 Dim defOrt As Tag_Ortsdaten = CType(objTag, Tag_Ortsdaten)
 
-                s = clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
+                s = BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
 
                 Select Case s
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}"
@@ -353,7 +353,7 @@ Partial Public Class Gebiete_Tree
                 Dim objTag = trvGebiete.SelectedNode.Tag
                 Dim defOrt As Tag_Ortsdaten = CType(objTag, Tag_Ortsdaten)
 
-                s = clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
+                s = BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
 
                 ' No fixed-GUID filter or permission check is made at this level; the event
                 ' receives any selected node's GUID. Only the Boolean argument differs from
@@ -366,7 +366,7 @@ Partial Public Class Gebiete_Tree
                 Dim objTag = trvGebiete.SelectedNode.Tag
                 Dim defOrt As Tag_Ortsdaten = CType(objTag, Tag_Ortsdaten)
 
-                s = clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
+                s = BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
 
                 Select Case s
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}"
@@ -384,7 +384,7 @@ Partial Public Class Gebiete_Tree
                 Dim objTag = trvGebiete.SelectedNode.Tag
                 Dim defOrt As Tag_Ortsdaten = CType(objTag, Tag_Ortsdaten)
 
-                s = clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
+                s = BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
 
                 ' Same as 100046 except for the Boolean argument, which is True here.
                 RaiseEvent UpdateGeomtriesFromShapeFile(s, True)
@@ -395,7 +395,7 @@ Partial Public Class Gebiete_Tree
                 Dim objTag = trvGebiete.SelectedNode.Tag
                 Dim defOrt As Tag_Ortsdaten = CType(objTag, Tag_Ortsdaten)
 
-                s = clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
+                s = BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
 
                 Select Case s
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}"
@@ -413,7 +413,7 @@ Partial Public Class Gebiete_Tree
                 Dim objTag = trvGebiete.SelectedNode.Tag
                 Dim defOrt As Tag_Ortsdaten = CType(objTag, Tag_Ortsdaten)
 
-                s = clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
+                s = BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
 
                 Select Case s
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}"
@@ -431,7 +431,7 @@ Partial Public Class Gebiete_Tree
                 Dim objTag = trvGebiete.SelectedNode.Tag
                 Dim defOrt As Tag_Ortsdaten = CType(objTag, Tag_Ortsdaten)
 
-                s = clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
+                s = BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
 
                 Select Case s
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}"
@@ -487,7 +487,7 @@ Partial Public Class Gebiete_Tree
                 Dim objTag = trvGebiete.SelectedNode.Tag
                 Dim defOrt As Tag_Ortsdaten = CType(objTag, Tag_Ortsdaten)
 
-                s = clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
+                s = BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
 
                 Select Case s
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
@@ -506,7 +506,7 @@ Partial Public Class Gebiete_Tree
                 Dim objTag = trvGebiete.SelectedNode.Tag
                 Dim defOrt As Tag_Ortsdaten = CType(objTag, Tag_Ortsdaten)
 
-                s = clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
+                s = BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
 
                 Select Case s
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
@@ -527,7 +527,7 @@ Partial Public Class Gebiete_Tree
                 Dim objTag = trvGebiete.SelectedNode.Tag
                 Dim defOrt As Tag_Ortsdaten = CType(objTag, Tag_Ortsdaten)
 
-                s = clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
+                s = BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
 
                 Select Case s
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
@@ -545,7 +545,7 @@ Partial Public Class Gebiete_Tree
                 Dim objTag = trvGebiete.SelectedNode.Tag
                 Dim defOrt As Tag_Ortsdaten = CType(objTag, Tag_Ortsdaten)
 
-                s = clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
+                s = BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
 
                 Select Case s
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
@@ -563,7 +563,7 @@ Partial Public Class Gebiete_Tree
                 Dim objTag = trvGebiete.SelectedNode.Tag
                 Dim defOrt As Tag_Ortsdaten = CType(objTag, Tag_Ortsdaten)
 
-                s = clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
+                s = BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
 
                 Select Case s
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
@@ -581,7 +581,7 @@ Partial Public Class Gebiete_Tree
                 Dim objTag = trvGebiete.SelectedNode.Tag
                 Dim defOrt As Tag_Ortsdaten = CType(objTag, Tag_Ortsdaten)
 
-                s = clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
+                s = BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
 
                 Select Case s
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
@@ -599,7 +599,7 @@ Partial Public Class Gebiete_Tree
                 Dim objTag = trvGebiete.SelectedNode.Tag
                 Dim defOrt As Tag_Ortsdaten = CType(objTag, Tag_Ortsdaten)
 
-                s = clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
+                s = BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
 
                 Select Case s
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
@@ -675,7 +675,7 @@ Partial Public Class Gebiete_Tree
 
                 ' The list holds the normalized GUID of the selected node only; children are not
                 ' included for this export.
-                guids.Add(clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort))
+                guids.Add(BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort))
 
                 Select Case s
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
@@ -693,7 +693,7 @@ Partial Public Class Gebiete_Tree
                 Dim objTag = trvGebiete.SelectedNode.Tag
                 Dim defOrt As Tag_Ortsdaten = CType(objTag, Tag_Ortsdaten)
 
-                guids.Add(clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort))
+                guids.Add(BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort))
 
                 Select Case s
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
@@ -709,7 +709,7 @@ Partial Public Class Gebiete_Tree
                 Dim objTag = trvGebiete.SelectedNode.Tag
                 Dim defOrt As Tag_Ortsdaten = CType(objTag, Tag_Ortsdaten)
 
-                s = clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
+                s = BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
 
                 Select Case s
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{279CA18A-72CD-42F2-9169-01E9916811BB}"
@@ -738,7 +738,7 @@ Partial Public Class Gebiete_Tree
                 Dim objTag = trvGebiete.SelectedNode.Tag
                 Dim defOrt As Tag_Ortsdaten = CType(objTag, Tag_Ortsdaten)
 
-                s = clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
+                s = BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
 
                 Select Case s
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{279CA18A-72CD-42F2-9169-01E9916811BB}"
@@ -764,7 +764,7 @@ Partial Public Class Gebiete_Tree
                 Dim objTag = trvGebiete.SelectedNode.Tag
                 Dim defOrt As Tag_Ortsdaten = CType(objTag, Tag_Ortsdaten)
 
-                s = clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
+                s = BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
 
                 Select Case s
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{279CA18A-72CD-42F2-9169-01E9916811BB}"
@@ -785,7 +785,7 @@ Partial Public Class Gebiete_Tree
                 Dim objTag = trvGebiete.SelectedNode.Tag
                 Dim defOrt As Tag_Ortsdaten = CType(objTag, Tag_Ortsdaten)
 
-                s = clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
+                s = BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
 
                 Select Case s
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{279CA18A-72CD-42F2-9169-01E9916811BB}"
@@ -817,8 +817,8 @@ Partial Public Class Gebiete_Tree
                         For Each ss As String In arr
                             ' Parts that fail IsGUID are dropped without a message. The rest are
                             ' normalized so SetParent receives GUIDs in the standard form.
-                            If clsGlobalFunctions.IsGUID(ss) = False Then Continue For
-                            guids.Add(clsGlobalFunctions.FormatGUID_Std(ss))
+                            If BaseClasses.clsGlobalFunctions.IsGUID(ss) = False Then Continue For
+                            guids.Add(BaseClasses.clsGlobalFunctions.FormatGUID_Std(ss))
                         Next
 
                         ' The parsed places are attached below the selected node s, which is the
@@ -843,7 +843,7 @@ Partial Public Class Gebiete_Tree
                 Dim objTag = trvGebiete.SelectedNode.Tag
                 Dim defOrt As Tag_Ortsdaten = CType(objTag, Tag_Ortsdaten)
 
-                guids.Add(clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort))
+                guids.Add(BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort))
 
                 Select Case s
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{279CA18A-72CD-42F2-9169-01E9916811BB}"
@@ -881,7 +881,7 @@ Partial Public Class Gebiete_Tree
                 Dim objTag = trvGebiete.SelectedNode.Tag
                 Dim defOrt As Tag_Ortsdaten = CType(objTag, Tag_Ortsdaten)
 
-                s = clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
+                s = BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
 
                 ' Runs for any selected node, fixed GUIDs included, and passes Nothing as the
                 ' second argument.
@@ -893,7 +893,7 @@ Partial Public Class Gebiete_Tree
                 Dim objTag = trvGebiete.SelectedNode.Tag
                 Dim defOrt As Tag_Ortsdaten = CType(objTag, Tag_Ortsdaten)
 
-                s = clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
+                s = BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
 
                 Select Case s
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{279CA18A-72CD-42F2-9169-01E9916811BB}"
@@ -909,7 +909,7 @@ Partial Public Class Gebiete_Tree
                 Dim objTag = trvGebiete.SelectedNode.Tag
                 Dim defOrt As Tag_Ortsdaten = CType(objTag, Tag_Ortsdaten)
 
-                s = clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
+                s = BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
 
                 Select Case s
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{279CA18A-72CD-42F2-9169-01E9916811BB}"
@@ -925,7 +925,7 @@ Partial Public Class Gebiete_Tree
                 Dim objTag = trvGebiete.SelectedNode.Tag
                 Dim defOrt As Tag_Ortsdaten = CType(objTag, Tag_Ortsdaten)
 
-                s = clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
+                s = BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
 
                 Select Case s
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{279CA18A-72CD-42F2-9169-01E9916811BB}"
@@ -941,7 +941,7 @@ Partial Public Class Gebiete_Tree
                 Dim objTag = trvGebiete.SelectedNode.Tag
                 Dim defOrt As Tag_Ortsdaten = CType(objTag, Tag_Ortsdaten)
 
-                s = clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
+                s = BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
 
                 Select Case s
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{279CA18A-72CD-42F2-9169-01E9916811BB}"
@@ -960,7 +960,7 @@ Partial Public Class Gebiete_Tree
                 Dim objTag = trvGebiete.SelectedNode.Tag
                 Dim defOrt As Tag_Ortsdaten = CType(objTag, Tag_Ortsdaten)
 
-                s = clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
+                s = BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
 
                 Select Case s
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{279CA18A-72CD-42F2-9169-01E9916811BB}"
@@ -976,7 +976,7 @@ Partial Public Class Gebiete_Tree
                 Dim objTag = trvGebiete.SelectedNode.Tag
                 Dim defOrt As Tag_Ortsdaten = CType(objTag, Tag_Ortsdaten)
 
-                s = clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
+                s = BaseClasses.clsGlobalFunctions.FormatGUID_Std(defOrt.GUID_Ort)
 
                 Select Case s
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{279CA18A-72CD-42F2-9169-01E9916811BB}"
@@ -996,7 +996,7 @@ Partial Public Class Gebiete_Tree
                 Me.Cursor = Cursors.WaitCursor
                 For i As Integer = 0 To Me.GridGroupingControl.Table.SelectedRecords.Count - 1
 
-                    Dim ID_Ort_t As String = clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
+                    Dim ID_Ort_t As String = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
 
                     Select Case ID_Ort_t
                         Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
@@ -1006,7 +1006,7 @@ Partial Public Class Gebiete_Tree
                             ' argument; the single-item cases pass True. Records without
                             ' permission are dropped without a message, and the action runs only
                             ' on what remains.
-                            If Me.IsItemGranted(clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString), False) = True Then guids.Add(clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString))
+                            If Me.IsItemGranted(BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString), False) = True Then guids.Add(BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString))
 
                     End Select
 
@@ -1028,13 +1028,13 @@ Partial Public Class Gebiete_Tree
                 Me.Cursor = Cursors.WaitCursor
                 For i As Integer = 0 To Me.GridGroupingControl.Table.SelectedRecords.Count - 1
 
-                    Dim ID_Ort_t As String = clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
+                    Dim ID_Ort_t As String = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
 
                     Select Case ID_Ort_t
                         Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
 
                         Case Else
-                            If Me.IsItemGranted(clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString), False) = True Then guids.Add(clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString))
+                            If Me.IsItemGranted(BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString), False) = True Then guids.Add(BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString))
 
                     End Select
 
@@ -1062,7 +1062,7 @@ Partial Public Class Gebiete_Tree
                 ' Geometry copy and paste work on exactly one record. With zero or several
                 ' selected the item does nothing.
                 If Me.GridGroupingControl.Table.SelectedRecords.Count <> 1 Then Exit Sub
-                Dim guid As String = clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(0).Record.GetData().Item("GUID_Ort").ToString)
+                Dim guid As String = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(0).Record.GetData().Item("GUID_Ort").ToString)
 
                 Select Case guid
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
@@ -1074,7 +1074,7 @@ Partial Public Class Gebiete_Tree
 
             Case 200058
                 If Me.GridGroupingControl.Table.SelectedRecords.Count <> 1 Then Exit Sub
-                Dim guid As String = clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(0).Record.GetData().Item("GUID_Ort").ToString)
+                Dim guid As String = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(0).Record.GetData().Item("GUID_Ort").ToString)
 
                 Select Case guid
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
@@ -1086,7 +1086,7 @@ Partial Public Class Gebiete_Tree
 
             Case 200059
                 If Me.GridGroupingControl.Table.SelectedRecords.Count <> 1 Then Exit Sub
-                Dim guid As String = clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(0).Record.GetData().Item("GUID_Ort").ToString)
+                Dim guid As String = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(0).Record.GetData().Item("GUID_Ort").ToString)
 
                 Select Case guid
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
@@ -1098,7 +1098,7 @@ Partial Public Class Gebiete_Tree
 
             Case 200040
                 If Me.GridGroupingControl.Table.SelectedRecords.Count <> 1 Then Exit Sub
-                Dim guid As String = clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(0).Record.GetData().Item("GUID_Ort").ToString)
+                Dim guid As String = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(0).Record.GetData().Item("GUID_Ort").ToString)
 
                 Select Case guid
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
@@ -1110,7 +1110,7 @@ Partial Public Class Gebiete_Tree
 
             Case 200062
                 If Me.GridGroupingControl.Table.SelectedRecords.Count <> 1 Then Exit Sub
-                Dim guid As String = clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(0).Record.GetData().Item("GUID_Ort").ToString)
+                Dim guid As String = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(0).Record.GetData().Item("GUID_Ort").ToString)
 
                 Select Case guid
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
@@ -1124,7 +1124,7 @@ Partial Public Class Gebiete_Tree
                 ' New places from the list are created below the GUID currently loaded into the
                 ' list, not below a selected record, so this works with no row selected.
                 If Me.IsItemGranted(_ListView_LoadedGUID, True) Then
-                    RaiseEvent NewOrt(clsGlobalFunctions.FormatGUID_Std(_ListView_LoadedGUID))
+                    RaiseEvent NewOrt(BaseClasses.clsGlobalFunctions.FormatGUID_Std(_ListView_LoadedGUID))
                 End If
 
             Case 200073
@@ -1138,7 +1138,7 @@ Partial Public Class Gebiete_Tree
 
                 ' Editing needs exactly one selected record; a multi-selection does nothing.
                 If Me.GridGroupingControl.Table.SelectedRecords.Count <> 1 Then Exit Sub
-                guid = clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(0).Record.GetData().Item("GUID_Ort").ToString)
+                guid = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(0).Record.GetData().Item("GUID_Ort").ToString)
                 Select Case guid
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
 
@@ -1153,7 +1153,7 @@ Partial Public Class Gebiete_Tree
                 If Me.GridGroupingControl.Table.SelectedRecords.Count = 0 Then Exit Sub
                 Me.Cursor = Cursors.WaitCursor
                 For i As Integer = 0 To Me.GridGroupingControl.Table.SelectedRecords.Count - 1
-                    Dim ID_Ort_t As String = clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
+                    Dim ID_Ort_t As String = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
 
                     Select Case ID_Ort_t
                         Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
@@ -1161,7 +1161,7 @@ Partial Public Class Gebiete_Tree
                         Case Else
                             ' This loop has no permission check: every non-fixed record is passed
                             ' to ClearGeometrys.
-                            guids.Add(clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString))
+                            guids.Add(BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString))
 
                     End Select
 
@@ -1177,13 +1177,13 @@ Partial Public Class Gebiete_Tree
                 If Me.GridGroupingControl.Table.SelectedRecords.Count = 0 Then Exit Sub
                 Me.Cursor = Cursors.WaitCursor
                 For i As Integer = 0 To Me.GridGroupingControl.Table.SelectedRecords.Count - 1
-                    Dim ID_Ort_t As String = clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
+                    Dim ID_Ort_t As String = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
 
                     Select Case ID_Ort_t
                         Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
 
                         Case Else
-                            guids.Add(clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString))
+                            guids.Add(BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString))
 
                     End Select
 
@@ -1201,13 +1201,13 @@ Partial Public Class Gebiete_Tree
                 If Me.GridGroupingControl.Table.SelectedRecords.Count = 0 Then Exit Sub
                 Me.Cursor = Cursors.WaitCursor
                 For i As Integer = 0 To Me.GridGroupingControl.Table.SelectedRecords.Count - 1
-                    Dim ID_Ort_t As String = clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
+                    Dim ID_Ort_t As String = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
 
                     Select Case ID_Ort_t
                         Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
 
                         Case Else
-                            guids.Add(clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString))
+                            guids.Add(BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString))
 
                     End Select
 
@@ -1223,13 +1223,13 @@ Partial Public Class Gebiete_Tree
                 If Me.GridGroupingControl.Table.SelectedRecords.Count = 0 Then Exit Sub
                 Me.Cursor = Cursors.WaitCursor
                 For i As Integer = 0 To Me.GridGroupingControl.Table.SelectedRecords.Count - 1
-                    Dim ID_Ort_t As String = clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
+                    Dim ID_Ort_t As String = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
 
                     Select Case ID_Ort_t
                         Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
 
                         Case Else
-                            guids.Add(clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString))
+                            guids.Add(BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString))
 
                     End Select
 
@@ -1245,13 +1245,13 @@ Partial Public Class Gebiete_Tree
                 If Me.GridGroupingControl.Table.SelectedRecords.Count = 0 Then Exit Sub
                 Me.Cursor = Cursors.WaitCursor
                 For i As Integer = 0 To Me.GridGroupingControl.Table.SelectedRecords.Count - 1
-                    Dim ID_Ort_t As String = clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
+                    Dim ID_Ort_t As String = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
 
                     Select Case ID_Ort_t
                         Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
 
                         Case Else
-                            guids.Add(clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString))
+                            guids.Add(BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString))
 
                     End Select
 
@@ -1267,13 +1267,13 @@ Partial Public Class Gebiete_Tree
                 If Me.GridGroupingControl.Table.SelectedRecords.Count = 0 Then Exit Sub
                 Me.Cursor = Cursors.WaitCursor
                 For i As Integer = 0 To Me.GridGroupingControl.Table.SelectedRecords.Count - 1
-                    Dim ID_Ort_t As String = clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
+                    Dim ID_Ort_t As String = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
 
                     Select Case ID_Ort_t
                         Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
 
                         Case Else
-                            guids.Add(clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString))
+                            guids.Add(BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString))
 
                     End Select
 
@@ -1288,7 +1288,7 @@ Partial Public Class Gebiete_Tree
                 Dim guid As String
 
                 If Me.GridGroupingControl.Table.SelectedRecords.Count <> 1 Then Exit Sub
-                guid = clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(0).Record.GetData().Item("GUID_Ort").ToString)
+                guid = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(0).Record.GetData().Item("GUID_Ort").ToString)
                 Select Case guid
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
 
@@ -1303,7 +1303,7 @@ Partial Public Class Gebiete_Tree
                 Dim guid As String
 
                 If Me.GridGroupingControl.Table.SelectedRecords.Count <> 1 Then Exit Sub
-                guid = clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(0).Record.GetData().Item("GUID_Ort").ToString)
+                guid = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(0).Record.GetData().Item("GUID_Ort").ToString)
                 Select Case guid
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
 
@@ -1320,14 +1320,14 @@ Partial Public Class Gebiete_Tree
                 Me.Cursor = Cursors.WaitCursor
                 For i As Integer = 0 To Me.GridGroupingControl.Table.SelectedRecords.Count - 1
                     Dim record = Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData()
-                    Dim ID_Ort_t As String = clsGlobalFunctions.FormatGUID_Std(record.Item("GUID_Ort").ToString)
+                    Dim ID_Ort_t As String = BaseClasses.clsGlobalFunctions.FormatGUID_Std(record.Item("GUID_Ort").ToString)
 
                     Select Case ID_Ort_t
                         Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
 
                         Case Else
                             If Me.IsItemGranted(ID_Ort_t, False) Then
-                                Select Case clsGlobalFunctions.NZ(record.Item("ID_Verwendung"), "")
+                                Select Case BaseClasses.clsGlobalFunctions.NZ(record.Item("ID_Verwendung"), "")
                                     Case -2
                                         guidsD.Add(ID_Ort_t)
                                     Case -1
@@ -1366,7 +1366,7 @@ Partial Public Class Gebiete_Tree
                 Me.Cursor = Cursors.WaitCursor
                 For i As Integer = 0 To Me.GridGroupingControl.Table.SelectedRecords.Count - 1
                     Dim record = Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData()
-                    Dim ID_Ort_t As String = clsGlobalFunctions.FormatGUID_Std(record.Item("GUID_Ort").ToString)
+                    Dim ID_Ort_t As String = BaseClasses.clsGlobalFunctions.FormatGUID_Std(record.Item("GUID_Ort").ToString)
 
                     Select Case ID_Ort_t
                         Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
@@ -1375,13 +1375,13 @@ Partial Public Class Gebiete_Tree
                             ' Only records whose Flag_Group is true take part. A missing value
                             ' counts as 0, that is False, so such a record is skipped without a
                             ' message.
-                            If CBool(clsGlobalFunctions.NZ(record.Item("Flag_Group"), 0)) Then
+                            If CBool(BaseClasses.clsGlobalFunctions.NZ(record.Item("Flag_Group"), 0)) Then
                                 If Me.IsItemGranted(ID_Ort_t, False) Then
                                     ' Transitions: 0 becomes -1 and -3 becomes -2. The two targets
                                     ' need separate SetVerwendung calls, so records are sorted
                                     ' into two lists by their current value. Records with any
                                     ' other value are dropped.
-                                    Select Case clsGlobalFunctions.NZ(record.Item("ID_Verwendung"), 0)
+                                    Select Case BaseClasses.clsGlobalFunctions.NZ(record.Item("ID_Verwendung"), 0)
                                         Case -3
                                             guidsD.Add(ID_Ort_t)
                                         Case 0
@@ -1419,7 +1419,7 @@ Partial Public Class Gebiete_Tree
                 If Me.GridGroupingControl.Table.SelectedRecords.Count = 0 Then Exit Sub
                 Me.Cursor = Cursors.WaitCursor
                 For i As Integer = 0 To Me.GridGroupingControl.Table.SelectedRecords.Count - 1
-                    Dim ID_Ort_t As String = clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
+                    Dim ID_Ort_t As String = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
 
                     Select Case ID_Ort_t
                         Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
@@ -1450,7 +1450,7 @@ Partial Public Class Gebiete_Tree
                 If Me.GridGroupingControl.Table.SelectedRecords.Count = 0 Then Exit Sub
                 Me.Cursor = Cursors.WaitCursor
                 For i As Integer = 0 To Me.GridGroupingControl.Table.SelectedRecords.Count - 1
-                    Dim ID_Ort_t As String = clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
+                    Dim ID_Ort_t As String = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
 
                     Select Case ID_Ort_t
                         Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
@@ -1477,7 +1477,7 @@ Partial Public Class Gebiete_Tree
                 If Me.GridGroupingControl.TableDescriptor.Columns.Contains("GUID_Ort") = False Then Exit Sub
                 Dim guids As New clsGUIDCollection(_App)
                 For i As Integer = 0 To Me.GridGroupingControl.Table.SelectedRecords.Count - 1
-                    Dim guid As String = clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
+                    Dim guid As String = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
                     Select Case guid
                         Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
 
@@ -1495,7 +1495,7 @@ Partial Public Class Gebiete_Tree
                 If Me.GridGroupingControl.TableDescriptor.Columns.Contains("GUID_Ort") = False Then Exit Sub
                 Dim guids As New clsGUIDCollection(_App)
                 For i As Integer = 0 To Me.GridGroupingControl.Table.SelectedRecords.Count - 1
-                    Dim guid As String = clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
+                    Dim guid As String = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
                     Select Case guid
                         Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
 
@@ -1515,14 +1515,14 @@ Partial Public Class Gebiete_Tree
                 Me.Cursor = Cursors.WaitCursor
                 For i As Integer = 0 To Me.GridGroupingControl.Table.SelectedRecords.Count - 1
                     Dim record = Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData()
-                    Dim ID_Ort_t As String = clsGlobalFunctions.FormatGUID_Std(record.Item("GUID_Ort").ToString)
+                    Dim ID_Ort_t As String = BaseClasses.clsGlobalFunctions.FormatGUID_Std(record.Item("GUID_Ort").ToString)
 
                     Select Case ID_Ort_t
                         Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
 
                         Case Else
                             If Me.IsItemGranted(ID_Ort_t, False) Then
-                                Select Case clsGlobalFunctions.NZ(record.Item("ID_Verwendung"), "")
+                                Select Case BaseClasses.clsGlobalFunctions.NZ(record.Item("ID_Verwendung"), "")
                                     Case -1
                                         guidsD.Add(ID_Ort_t)
                                     Case 0
@@ -1555,14 +1555,14 @@ Partial Public Class Gebiete_Tree
                 Me.Cursor = Cursors.WaitCursor
                 For i As Integer = 0 To Me.GridGroupingControl.Table.SelectedRecords.Count - 1
                     Dim record = Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData()
-                    Dim ID_Ort_t As String = clsGlobalFunctions.FormatGUID_Std(record.Item("GUID_Ort").ToString)
+                    Dim ID_Ort_t As String = BaseClasses.clsGlobalFunctions.FormatGUID_Std(record.Item("GUID_Ort").ToString)
 
                     Select Case ID_Ort_t
                         Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
 
                         Case Else
                             If Me.IsItemGranted(ID_Ort_t, False) Then
-                                Select Case clsGlobalFunctions.NZ(record.Item("ID_Verwendung"), "")
+                                Select Case BaseClasses.clsGlobalFunctions.NZ(record.Item("ID_Verwendung"), "")
                                     Case -3
                                         guidsD.Add(ID_Ort_t)
                                     Case -2
@@ -1593,7 +1593,7 @@ Partial Public Class Gebiete_Tree
                 If Me.GridGroupingControl.Table.SelectedRecords.Count = 0 Then Exit Sub
                 Me.Cursor = Cursors.WaitCursor
                 For i As Integer = 0 To Me.GridGroupingControl.Table.SelectedRecords.Count - 1
-                    Dim ID_Ort_t As String = clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
+                    Dim ID_Ort_t As String = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
 
                     Select Case ID_Ort_t
                         Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
@@ -1738,7 +1738,7 @@ Partial Public Class Gebiete_Tree
                 If Me.GridGroupingControl.Table.SelectedRecords.Count = 0 Then Exit Sub
                 Me.Cursor = Cursors.WaitCursor
                 For i As Integer = 0 To Me.GridGroupingControl.Table.SelectedRecords.Count - 1
-                    Dim ID_Ort_t As String = clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
+                    Dim ID_Ort_t As String = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
 
                     Select Case ID_Ort_t
                         ' Searches and export-list changes exclude only three fixed GUIDs and make
@@ -1762,7 +1762,7 @@ Partial Public Class Gebiete_Tree
                 If Me.GridGroupingControl.Table.SelectedRecords.Count = 0 Then Exit Sub
                 Me.Cursor = Cursors.WaitCursor
                 For i As Integer = 0 To Me.GridGroupingControl.Table.SelectedRecords.Count - 1
-                    Dim ID_Ort_t As String = clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
+                    Dim ID_Ort_t As String = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
 
                     Select Case ID_Ort_t
                         Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{279CA18A-72CD-42F2-9169-01E9916811BB}"
@@ -1786,7 +1786,7 @@ Partial Public Class Gebiete_Tree
                 If Me.GridGroupingControl.Table.SelectedRecords.Count = 0 Then Exit Sub
                 Me.Cursor = Cursors.WaitCursor
                 For i As Integer = 0 To Me.GridGroupingControl.Table.SelectedRecords.Count - 1
-                    Dim ID_Ort_t As String = clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
+                    Dim ID_Ort_t As String = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
 
                     Select Case ID_Ort_t
                         Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{279CA18A-72CD-42F2-9169-01E9916811BB}"
@@ -1813,7 +1813,7 @@ Partial Public Class Gebiete_Tree
                 If Me.GridGroupingControl.Table.SelectedRecords.Count = 0 Then Exit Sub
                 Me.Cursor = Cursors.WaitCursor
                 For i As Integer = 0 To Me.GridGroupingControl.Table.SelectedRecords.Count - 1
-                    Dim ID_Ort_t As String = clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
+                    Dim ID_Ort_t As String = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
 
                     Select Case ID_Ort_t
                         Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{279CA18A-72CD-42F2-9169-01E9916811BB}"
@@ -1837,7 +1837,7 @@ Partial Public Class Gebiete_Tree
                 If Me.GridGroupingControl.Table.SelectedRecords.Count = 0 Then Exit Sub
                 Me.Cursor = Cursors.WaitCursor
                 For i As Integer = 0 To Me.GridGroupingControl.Table.SelectedRecords.Count - 1
-                    Dim ID_Ort_t As String = clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
+                    Dim ID_Ort_t As String = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
 
                     Select Case ID_Ort_t
                         Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{279CA18A-72CD-42F2-9169-01E9916811BB}"
@@ -1867,7 +1867,7 @@ Partial Public Class Gebiete_Tree
                 If Me.GridGroupingControl.Table.SelectedRecords.Count = 0 Then Exit Sub
                 Me.Cursor = Cursors.WaitCursor
                 For i As Integer = 0 To Me.GridGroupingControl.Table.SelectedRecords.Count - 1
-                    Dim ID_Ort_t As String = clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
+                    Dim ID_Ort_t As String = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
 
                     Select Case ID_Ort_t
                         Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{279CA18A-72CD-42F2-9169-01E9916811BB}"
@@ -1889,7 +1889,7 @@ Partial Public Class Gebiete_Tree
             Case 200002
                 If Me.GridGroupingControl.Table.SelectedRecords.Count <> 1 Then Exit Sub
 
-                Dim guid As String = clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(0).Record.GetData().Item("GUID_Ort").ToString)
+                Dim guid As String = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(0).Record.GetData().Item("GUID_Ort").ToString)
 
                 Select Case guid
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
@@ -1927,7 +1927,7 @@ Partial Public Class Gebiete_Tree
             Case 200056
                 If Me.GridGroupingControl.Table.SelectedRecords.Count <> 1 Then Exit Sub
 
-                Dim guid As String = clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(0).Record.GetData().Item("GUID_Ort").ToString)
+                Dim guid As String = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(0).Record.GetData().Item("GUID_Ort").ToString)
 
                 Select Case guid
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
@@ -1945,7 +1945,7 @@ Partial Public Class Gebiete_Tree
                 If Me.GridGroupingControl.Table.SelectedRecords.Count = 0 Then Exit Sub
                 Me.Cursor = Cursors.WaitCursor
                 For i As Integer = 0 To Me.GridGroupingControl.Table.SelectedRecords.Count - 1
-                    Dim ID_Ort_t As String = clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
+                    Dim ID_Ort_t As String = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
 
                     Select Case ID_Ort_t
                         Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
@@ -1955,7 +1955,7 @@ Partial Public Class Gebiete_Tree
                             Exit Sub
 
                         Case Else
-                            guids.Add(clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString))
+                            guids.Add(BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString))
 
                     End Select
 
@@ -1968,7 +1968,7 @@ Partial Public Class Gebiete_Tree
             Case 200004
                 If Me.GridGroupingControl.Table.SelectedRecords.Count <> 1 Then Exit Sub
 
-                Dim guid As String = clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(0).Record.GetData().Item("GUID_Ort").ToString)
+                Dim guid As String = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(0).Record.GetData().Item("GUID_Ort").ToString)
 
                 Select Case guid
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
@@ -1983,7 +1983,7 @@ Partial Public Class Gebiete_Tree
             Case 200012
                 If Me.GridGroupingControl.Table.SelectedRecords.Count <> 1 Then Exit Sub
 
-                Dim guid As String = clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(0).Record.GetData().Item("GUID_Ort").ToString)
+                Dim guid As String = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(0).Record.GetData().Item("GUID_Ort").ToString)
 
                 Select Case guid
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
@@ -1998,7 +1998,7 @@ Partial Public Class Gebiete_Tree
             Case 200041
                 If Me.GridGroupingControl.Table.SelectedRecords.Count <> 1 Then Exit Sub
 
-                Dim guid As String = clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(0).Record.GetData().Item("GUID_Ort").ToString)
+                Dim guid As String = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(0).Record.GetData().Item("GUID_Ort").ToString)
 
                 Select Case guid
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
@@ -2013,7 +2013,7 @@ Partial Public Class Gebiete_Tree
             Case 200017
                 If Me.GridGroupingControl.Table.SelectedRecords.Count <> 1 Then Exit Sub
 
-                Dim guid As String = clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(0).Record.GetData().Item("GUID_Ort").ToString)
+                Dim guid As String = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(0).Record.GetData().Item("GUID_Ort").ToString)
 
                 Select Case guid
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
@@ -2028,7 +2028,7 @@ Partial Public Class Gebiete_Tree
             Case 200007
                 If Me.GridGroupingControl.Table.SelectedRecords.Count <> 1 Then Exit Sub
 
-                Dim guid As String = clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(0).Record.GetData().Item("GUID_Ort").ToString)
+                Dim guid As String = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(0).Record.GetData().Item("GUID_Ort").ToString)
 
                 ' Shown for any single selected record; this item has no fixed-GUID filter.
                 RaiseEvent ShowInMap(guid)
@@ -2049,7 +2049,7 @@ Partial Public Class Gebiete_Tree
                     If Me.GridGroupingControl.Table.SelectedRecords.Count = 0 Then Exit Sub
                     Me.Cursor = Cursors.WaitCursor
                     For i As Integer = 0 To Me.GridGroupingControl.Table.SelectedRecords.Count - 1
-                        Dim ID_Ort_t As String = clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
+                        Dim ID_Ort_t As String = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
                         Select Case ID_Ort_t
                             Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
                                 ' Unlike most list loops, a single fixed GUID in the selection
@@ -2058,7 +2058,7 @@ Partial Public Class Gebiete_Tree
                                 Exit Sub
 
                             Case Else
-                                guids.Add(clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString))
+                                guids.Add(BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString))
 
                         End Select
                     Next
@@ -2089,13 +2089,13 @@ Partial Public Class Gebiete_Tree
                     If Me.GridGroupingControl.Table.SelectedRecords.Count = 0 Then Exit Sub
                     Me.Cursor = Cursors.WaitCursor
                     For i As Integer = 0 To Me.GridGroupingControl.Table.SelectedRecords.Count - 1
-                        Dim ID_Ort_t As String = clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
+                        Dim ID_Ort_t As String = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
                         Select Case ID_Ort_t
                             Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
                                 Exit Sub
 
                             Case Else
-                                guids.Add(clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString))
+                                guids.Add(BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString))
 
                         End Select
                     Next
@@ -2125,13 +2125,13 @@ Partial Public Class Gebiete_Tree
                     If Me.GridGroupingControl.Table.SelectedRecords.Count = 0 Then Exit Sub
                     Me.Cursor = Cursors.WaitCursor
                     For i As Integer = 0 To Me.GridGroupingControl.Table.SelectedRecords.Count - 1
-                        Dim ID_Ort_t As String = clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
+                        Dim ID_Ort_t As String = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
                         Select Case ID_Ort_t
                             Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
                                 Exit Sub
 
                             Case Else
-                                guids.Add(clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString))
+                                guids.Add(BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString))
 
                         End Select
                     Next
@@ -2158,13 +2158,13 @@ Partial Public Class Gebiete_Tree
                     If Me.GridGroupingControl.Table.SelectedRecords.Count = 0 Then Exit Sub
                     Me.Cursor = Cursors.WaitCursor
                     For i As Integer = 0 To Me.GridGroupingControl.Table.SelectedRecords.Count - 1
-                        Dim ID_Ort_t As String = clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
+                        Dim ID_Ort_t As String = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString)
                         Select Case ID_Ort_t
                             Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
                                 Exit Sub
 
                             Case Else
-                                guids.Add(clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString))
+                                guids.Add(BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString))
 
                         End Select
                     Next

@@ -66,7 +66,7 @@ Partial Public Class Gebiete_Tree
 
         Try
             ' An empty place GUID ends the check before any dialog is shown.
-            If clsGlobalFunctions.GUID_Empty(GUID_Ort) Then Exit Sub
+            If BaseClasses.clsGlobalFunctions.GUID_Empty(GUID_Ort) Then Exit Sub
             Me.UseWaitCursor = True
             Me.Cursor = Cursors.WaitCursor
 
@@ -76,7 +76,7 @@ Partial Public Class Gebiete_Tree
                 .Text = _App.Version.AppTitle
                 .HeaderText = "Typ auswählen"
                 .IsHeaderVisible = True
-                .Type = NORNERIO.Standard.Controls.Eingabe.eType.DL_List
+                .Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
 
                 'Auswahlliste
                 .ClearItems()
@@ -133,13 +133,13 @@ Partial Public Class Gebiete_Tree
                     For Each sGUID_Ort As String In oGUIDs_Parent.Keys
                         oDR_Cat = oDT_Cats.NewRow
                         With oDR_Cat
-                            .Item("GUID_Ort") = clsGlobalFunctions.FormatGUID_Std(sGUID_Ort)
+                            .Item("GUID_Ort") = BaseClasses.clsGlobalFunctions.FormatGUID_Std(sGUID_Ort)
                             ' There is one lookup per row. NZ turns a missing name into an empty
                             ' string, so a place without a tblGeometrie row still gets a row.
-                            .Item("Ortsbezeichnung") = clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection,
+                            .Item("Ortsbezeichnung") = BaseClasses.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection,
                                                                                                             "Ortsbezeichnung",
                                                                                                             "tblGeometrie",
-                                                                                                            "GUID_Ort=" & clsGlobalFunctions.FormatGUID(sGUID_Ort, _App.Database.OLEDBConnection, ",", True),
+                                                                                                            "GUID_Ort=" & BaseClasses.clsGlobalFunctions.FormatGUID(sGUID_Ort, _App.Database.OLEDBConnection, ",", True),
                                                                                                             _App.Database.CommandTimeOut,
                                                                                                             _App.Database.OLEDBTransaction,
                                                                                                             True), "")
@@ -154,11 +154,11 @@ Partial Public Class Gebiete_Tree
                 For Each sGUID_Ort As String In oGUIDs_none
                     oDR_Cat = oDT_Cats.NewRow
                     With oDR_Cat
-                        .Item("GUID_Ort") = clsGlobalFunctions.FormatGUID_Std(sGUID_Ort)
-                        .Item("Ortsbezeichnung") = clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection,
+                        .Item("GUID_Ort") = BaseClasses.clsGlobalFunctions.FormatGUID_Std(sGUID_Ort)
+                        .Item("Ortsbezeichnung") = BaseClasses.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection,
                                                                                                         "Ortsbezeichnung",
                                                                                                         "tblGeometrie",
-                                                                                                        "GUID_Ort=" & clsGlobalFunctions.FormatGUID(sGUID_Ort, _App.Database.OLEDBConnection, ",", True),
+                                                                                                        "GUID_Ort=" & BaseClasses.clsGlobalFunctions.FormatGUID(sGUID_Ort, _App.Database.OLEDBConnection, ",", True),
                                                                                                         _App.Database.CommandTimeOut,
                                                                                                         _App.Database.OLEDBTransaction,
                                                                                                         True), "")
@@ -229,7 +229,7 @@ Partial Public Class Gebiete_Tree
         Dim sOrtsbezeichnung As String = ""
 
         ' Überspringen für Root-Element
-        If clsGlobalFunctions.GUID_Empty(GUID_Parent_New) Then
+        If BaseClasses.clsGlobalFunctions.GUID_Empty(GUID_Parent_New) Then
             Return True
         End If
 
@@ -268,11 +268,11 @@ Partial Public Class Gebiete_Tree
                 For Each iTyp As Integer In oGUIDs_Parent.Item(sGUID_Ort)
                     oDR_Cat = oDT_Cats.NewRow
                     With oDR_Cat
-                        .Item("GUID_Ort") = clsGlobalFunctions.FormatGUID_Std(sGUID_Ort)
-                        .Item("Ortsbezeichnung") = clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection,
+                        .Item("GUID_Ort") = BaseClasses.clsGlobalFunctions.FormatGUID_Std(sGUID_Ort)
+                        .Item("Ortsbezeichnung") = BaseClasses.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection,
                                                                                                         "Ortsbezeichnung",
                                                                                                         "tblGeometrie",
-                                                                                                        "GUID_Ort=" & clsGlobalFunctions.FormatGUID(sGUID_Ort, _App.Database.OLEDBConnection, ",", True),
+                                                                                                        "GUID_Ort=" & BaseClasses.clsGlobalFunctions.FormatGUID(sGUID_Ort, _App.Database.OLEDBConnection, ",", True),
                                                                                                         _App.Database.CommandTimeOut,
                                                                                                         _App.Database.OLEDBTransaction,
                                                                                                         True), "")
@@ -345,7 +345,7 @@ Partial Public Class Gebiete_Tree
         For Each sQuery As String In oGUIDs.Querys
             ' Only rows with Flag_Service=1 are changed. Places with a tblLockStatus entry for
             ' ID_Entity=2 and ID_Locktype>0 are left untouched.
-            _App.Database.Execute("UPDATE tblGeometrie SET Flag_DownloadQuery = " & clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & " WHERE Flag_Service=1 AND GUID_Ort IN (" & sQuery & ") AND NOT GUID_Ort IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=2 AND ID_Locktype>0)")
+            _App.Database.Execute("UPDATE tblGeometrie SET Flag_DownloadQuery = " & BaseClasses.clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & " WHERE Flag_Service=1 AND GUID_Ort IN (" & sQuery & ") AND NOT GUID_Ort IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=2 AND ID_Locktype>0)")
         Next
         UpdateList()
     End Sub
@@ -438,7 +438,7 @@ Partial Public Class Gebiete_Tree
                 'Prüfung auf Berechtigung des Ortes
                 If Not _App.Ortsberechtigung(sGUID_Ort_DB).Flag_Edit Then
                     v_Result = Nothing
-                    v_Result.GUID_Ort = clsGlobalFunctions.FormatGUID_Std(sGUID_Ort_DB)
+                    v_Result.GUID_Ort = BaseClasses.clsGlobalFunctions.FormatGUID_Std(sGUID_Ort_DB)
                     v_Result.GUID_Parent = ""
                     v_Result.Ortsbezeichnung = om_Ort_DB.Ortsbezeichnung
                     v_Result.Ortsbezeichnung_Parent = ""
@@ -455,7 +455,7 @@ Partial Public Class Gebiete_Tree
                 'Prüfung auf Existenz der Geometrie
                 If om_Ort_DB.Geometry Is Nothing Then
                     v_Result = Nothing
-                    v_Result.GUID_Ort = clsGlobalFunctions.FormatGUID_Std(sGUID_Ort_DB)
+                    v_Result.GUID_Ort = BaseClasses.clsGlobalFunctions.FormatGUID_Std(sGUID_Ort_DB)
                     v_Result.GUID_Parent = ""
                     v_Result.Ortsbezeichnung = om_Ort_DB.Ortsbezeichnung
                     v_Result.Ortsbezeichnung_Parent = ""
@@ -471,7 +471,7 @@ Partial Public Class Gebiete_Tree
                 sbFilter.Clear()
                 sbFilter.Append("tblGeometrie.Geometrietyp=5")
                 ' The place itself is excluded so it can never be proposed as its own parent.
-                sbFilter.Append(" AND tblGeometrie.GUID_Ort <> " & clsGlobalFunctions.FormatGUID(sGUID_Ort_DB, _App.Database.OLEDBConnection, ",", True))
+                sbFilter.Append(" AND tblGeometrie.GUID_Ort <> " & BaseClasses.clsGlobalFunctions.FormatGUID(sGUID_Ort_DB, _App.Database.OLEDBConnection, ",", True))
 
                 If iID_Ortstyp > 0 Then
                     'Filter der Tabelle tblGeometrieOrtstypen wird innerhalb der Klasse geregelt
@@ -500,7 +500,7 @@ Partial Public Class Gebiete_Tree
 
                 If Not om_Spatial.Filter_All(0.0) Then
                     v_Result = Nothing
-                    v_Result.GUID_Ort = clsGlobalFunctions.FormatGUID_Std(sGUID_Ort_DB)
+                    v_Result.GUID_Ort = BaseClasses.clsGlobalFunctions.FormatGUID_Std(sGUID_Ort_DB)
                     v_Result.GUID_Parent = ""
                     v_Result.Ortsbezeichnung = om_Ort_DB.Ortsbezeichnung
                     v_Result.Ortsbezeichnung_Parent = ""
@@ -514,7 +514,7 @@ Partial Public Class Gebiete_Tree
 
                 If om_Spatial.GUIDs_Orte_Result.Count = 0 Then
                     v_Result = Nothing
-                    v_Result.GUID_Ort = clsGlobalFunctions.FormatGUID_Std(sGUID_Ort_DB)
+                    v_Result.GUID_Ort = BaseClasses.clsGlobalFunctions.FormatGUID_Std(sGUID_Ort_DB)
                     v_Result.GUID_Parent = ""
                     v_Result.Ortsbezeichnung = om_Ort_DB.Ortsbezeichnung
                     v_Result.Ortsbezeichnung_Parent = ""
@@ -559,7 +559,7 @@ Partial Public Class Gebiete_Tree
                         Case frmSearchSpatialParent.eModusPfad.SameFolder
                             ' SameFolder accepts only candidates that share the source place's
                             ' direct parent.
-                            If Not clsGlobalFunctions.GUID_Equal(om_Ort_SPT.GUID_Parent, om_Ort_DB.GUID_Parent) Then Continue For
+                            If Not BaseClasses.clsGlobalFunctions.GUID_Equal(om_Ort_SPT.GUID_Parent, om_Ort_DB.GUID_Parent) Then Continue For
                         Case frmSearchSpatialParent.eModusPfad.ParentFolder
                             'Parent des Ortes darf nicht -1 betragen
                             'Dann muss der parentFolder der Quelle der GUID des Parents des Ortes entsprechen
@@ -570,16 +570,16 @@ Partial Public Class Gebiete_Tree
                             ' keine Treffer" status. With Parents = 3 the folder is read from
                             ' index 1.
                             sParentFolderGUID = om_Ort_DB.get_ParentData(om_Ort_DB.Parents - 2).GUID_Ort
-                            If Not clsGlobalFunctions.GUID_Equal(om_Ort_SPT.GUID_Parent, sParentFolderGUID) Then Continue For
+                            If Not BaseClasses.clsGlobalFunctions.GUID_Equal(om_Ort_SPT.GUID_Parent, sParentFolderGUID) Then Continue For
                         Case frmSearchSpatialParent.eModusPfad.SameFolderOrChild
                             'Alle Orte der Gruppe und deren Childs werden als Parent-Ports erlaubt
 
                             'Der gleichen Gruppe ?
-                            If Not clsGlobalFunctions.GUID_Equal(om_Ort_SPT.GUID_Parent, om_Ort_DB.GUID_Parent) Then
+                            If Not BaseClasses.clsGlobalFunctions.GUID_Equal(om_Ort_SPT.GUID_Parent, om_Ort_DB.GUID_Parent) Then
                                 bFlag_MatchFound = False
                                 'Eines der Parents des räumlichen Orts muss der Folder von SuchOrt sein
                                 For Z = 0 To om_Ort_SPT.Parents - 1
-                                    If clsGlobalFunctions.GUID_Equal(om_Ort_SPT.get_ParentData(Z).GUID_Ort, om_Ort_DB.GUID_Parent) Then
+                                    If BaseClasses.clsGlobalFunctions.GUID_Equal(om_Ort_SPT.get_ParentData(Z).GUID_Ort, om_Ort_DB.GUID_Parent) Then
                                         bFlag_MatchFound = True
                                         Exit For
                                     End If
@@ -597,13 +597,13 @@ Partial Public Class Gebiete_Tree
                             ' This is the same rule as SameFolderOrChild, but one level higher.
                             ' The candidate passes if it sits in the folder above the source
                             ' place's folder or anywhere below it.
-                            If Not clsGlobalFunctions.GUID_Equal(om_Ort_SPT.GUID_Parent, sParentFolderGUID) Then
+                            If Not BaseClasses.clsGlobalFunctions.GUID_Equal(om_Ort_SPT.GUID_Parent, sParentFolderGUID) Then
 
                                 bFlag_MatchFound = False
 
                                 'Eines der Parents des räumlichen Orts muss der Folder von SuchOrt sein
                                 For Z = 0 To om_Ort_SPT.Parents - 1
-                                    If clsGlobalFunctions.GUID_Equal(om_Ort_SPT.get_ParentData(Z).GUID_Ort, sParentFolderGUID) Then
+                                    If BaseClasses.clsGlobalFunctions.GUID_Equal(om_Ort_SPT.get_ParentData(Z).GUID_Ort, sParentFolderGUID) Then
                                         bFlag_MatchFound = True
                                         Exit For
                                     End If
@@ -647,9 +647,9 @@ Partial Public Class Gebiete_Tree
                         ' Candidates can pass the spatial query and still all be rejected by the
                         ' path rules or for missing geometry. That case is reported with the same
                         ' status as an empty query result.
-                        If clsGlobalFunctions.GUID_Empty(sID_Ort_Smallest) Then
+                        If BaseClasses.clsGlobalFunctions.GUID_Empty(sID_Ort_Smallest) Then
                             v_Result = Nothing
-                            v_Result.GUID_Ort = clsGlobalFunctions.FormatGUID_Std(sGUID_Ort_DB)
+                            v_Result.GUID_Ort = BaseClasses.clsGlobalFunctions.FormatGUID_Std(sGUID_Ort_DB)
                             v_Result.GUID_Parent = ""
                             v_Result.Ortsbezeichnung = om_Ort_DB.Ortsbezeichnung
                             v_Result.Ortsbezeichnung_Parent = ""
@@ -661,8 +661,8 @@ Partial Public Class Gebiete_Tree
                             lis_Result.Add(v_Result)
                         Else
                             v_Result = Nothing
-                            v_Result.GUID_Ort = clsGlobalFunctions.FormatGUID_Std(sGUID_Ort_DB)
-                            v_Result.GUID_Parent = clsGlobalFunctions.FormatGUID_Std(sID_Ort_Smallest)
+                            v_Result.GUID_Ort = BaseClasses.clsGlobalFunctions.FormatGUID_Std(sGUID_Ort_DB)
+                            v_Result.GUID_Parent = BaseClasses.clsGlobalFunctions.FormatGUID_Std(sID_Ort_Smallest)
                             v_Result.Ortsbezeichnung = om_Ort_DB.Ortsbezeichnung
                             v_Result.Ortsbezeichnung_Parent = sOrtsbezeichnung_Smallest
                             v_Result.Pfad_Parent = sParentsPath_Smallest
@@ -673,9 +673,9 @@ Partial Public Class Gebiete_Tree
                             lis_Result.Add(v_Result)
                         End If
                     Case frmSearchSpatialParent.eModusSelect.DeepestChild
-                        If clsGlobalFunctions.GUID_Empty(sID_Ort_Deepest) Then
+                        If BaseClasses.clsGlobalFunctions.GUID_Empty(sID_Ort_Deepest) Then
                             v_Result = Nothing
-                            v_Result.GUID_Ort = clsGlobalFunctions.FormatGUID_Std(sGUID_Ort_DB)
+                            v_Result.GUID_Ort = BaseClasses.clsGlobalFunctions.FormatGUID_Std(sGUID_Ort_DB)
                             v_Result.GUID_Parent = ""
                             v_Result.Ortsbezeichnung = om_Ort_DB.Ortsbezeichnung
                             v_Result.Ortsbezeichnung_Parent = ""
@@ -687,8 +687,8 @@ Partial Public Class Gebiete_Tree
                             lis_Result.Add(v_Result)
                         Else
                             v_Result = Nothing
-                            v_Result.GUID_Ort = clsGlobalFunctions.FormatGUID_Std(sGUID_Ort_DB)
-                            v_Result.GUID_Parent = clsGlobalFunctions.FormatGUID_Std(sID_Ort_Deepest)
+                            v_Result.GUID_Ort = BaseClasses.clsGlobalFunctions.FormatGUID_Std(sGUID_Ort_DB)
+                            v_Result.GUID_Parent = BaseClasses.clsGlobalFunctions.FormatGUID_Std(sID_Ort_Deepest)
                             v_Result.Ortsbezeichnung = om_Ort_DB.Ortsbezeichnung
                             v_Result.Ortsbezeichnung_Parent = sOrtsbezeichnung_Deepest
                             v_Result.Pfad_Parent = sParentsPath_Deepest

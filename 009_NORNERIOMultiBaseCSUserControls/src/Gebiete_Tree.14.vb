@@ -49,7 +49,7 @@ Partial Public Class Gebiete_Tree
             .InsertToFilterTable = False
             ' The current parent is excluded, so the place is never offered a move into the folder
             ' it is already in.
-            .WhereClause = "Geometrietyp=5 AND Flag_Group=1 AND NOT GUID_Parent=" & clsGlobalFunctions.FormatGUID(objOrt_Checked.GUID_Parent, _App.Database.OLEDBConnection, ",", True)
+            .WhereClause = "Geometrietyp=5 AND Flag_Group=1 AND NOT GUID_Parent=" & BaseClasses.clsGlobalFunctions.FormatGUID(objOrt_Checked.GUID_Parent, _App.Database.OLEDBConnection, ",", True)
             ' If the spatial query fails, the method returns without a message.
             If Not .Filter_All(0) Then Return
 
@@ -75,10 +75,10 @@ Partial Public Class Gebiete_Tree
 
                 If datOrte.Rows.Count = 1 Then
                     If MessageBox.Show("Möchten Sie den Ort »" & objOrt_Checked.Ortsbezeichnung & "«" & vbNewLine &
-                                       " in den Ordner »" & clsGlobalFunctions.NZ(datOrte.Rows(0)("Ortsbezeichnung"), "") & "« verschieben?",
+                                       " in den Ordner »" & BaseClasses.clsGlobalFunctions.NZ(datOrte.Rows(0)("Ortsbezeichnung"), "") & "« verschieben?",
                                        _App.Version.AppTitle,
                                        MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
-                        newParent = clsGlobalFunctions.NZ(datOrte.Rows(0)("GUID_Ort"), "").ToString
+                        newParent = BaseClasses.clsGlobalFunctions.NZ(datOrte.Rows(0)("GUID_Ort"), "").ToString
                     Else
                         Return
                     End If
@@ -220,7 +220,7 @@ Partial Public Class Gebiete_Tree
 
             ' Select Case compares strings exactly, so the GUID is normalised with FormatGUID_Std
             ' before it is matched against the braced literals.
-            Select Case clsGlobalFunctions.FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(i).Record.GetData.Item("GUID_Ort").ToString())
+            Select Case BaseClasses.clsGlobalFunctions.FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(i).Record.GetData.Item("GUID_Ort").ToString())
 
                 ' The listed folders are left out of editing without notice. If only such folders
                 ' were selected, EditItems is raised with an empty list.
@@ -265,7 +265,7 @@ Partial Public Class Gebiete_Tree
 
         For i = 0 To GridGroupingControl.Table.SelectedRecords.Count - 1
 
-            Select Case clsGlobalFunctions.FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(i).Record.GetData.Item("GUID_Ort").ToString())
+            Select Case BaseClasses.clsGlobalFunctions.FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(i).Record.GetData.Item("GUID_Ort").ToString())
 
                 Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}" 'Bundesrepublik Deutschland
                     'Nichts tun
@@ -314,15 +314,15 @@ Partial Public Class Gebiete_Tree
                                              "Möchten Sie den ausgewählten Ort wirklich löschen?",
                                              TaskDialogCommonButtons.Yes + TaskDialogCommonButtons.No, "", 180, "", TaskDialogIcon.Information)
 
-                Case clsGlobalFunctions.AKTaskDialogCommonButtons.Yes
+                Case BaseClasses.clsGlobalFunctions.AKTaskDialogCommonButtons.Yes
 
-                    RaiseEvent DeleteOrt(clsGlobalFunctions.FormatGUID_Std(DeleteOrte(0)))
+                    RaiseEvent DeleteOrt(BaseClasses.clsGlobalFunctions.FormatGUID_Std(DeleteOrte(0)))
 
                     Me.UpdateList()
                     ' After deleting, the child nodes of the folder shown in the list are rebuilt,
                     ' but only if that folder exists in the tree.
-                    If trvGebiete.Nodes.Find(clsGlobalFunctions.FormatGUID_Std(_ListView_LoadedGUID), True).Length > 0 Then
-                        Call TreeView_UpdateNodeChilds(trvGebiete.Nodes.Find(clsGlobalFunctions.FormatGUID_Std(_ListView_LoadedGUID), True)(0))
+                    If trvGebiete.Nodes.Find(BaseClasses.clsGlobalFunctions.FormatGUID_Std(_ListView_LoadedGUID), True).Length > 0 Then
+                        Call TreeView_UpdateNodeChilds(trvGebiete.Nodes.Find(BaseClasses.clsGlobalFunctions.FormatGUID_Std(_ListView_LoadedGUID), True)(0))
                     End If
 
             End Select
@@ -337,14 +337,14 @@ Partial Public Class Gebiete_Tree
                                              TaskDialogCommonButtons.Yes + TaskDialogCommonButtons.No,
                                              "Orte werden nur dann gelöscht, wenn sie nicht in der Datenbank verwendet werden.", 180, "", TaskDialogIcon.Information)
 
-                Case clsGlobalFunctions.AKTaskDialogCommonButtons.Yes
+                Case BaseClasses.clsGlobalFunctions.AKTaskDialogCommonButtons.Yes
 
                     'Alle löschen...
                     Me.DeleteOrte(DeleteOrte)
 
                     Me.UpdateList()
-                    If trvGebiete.Nodes.Find(clsGlobalFunctions.FormatGUID_Std(_ListView_LoadedGUID), True).Length > 0 Then
-                        Call TreeView_UpdateNodeChilds(trvGebiete.Nodes.Find(clsGlobalFunctions.FormatGUID_Std(_ListView_LoadedGUID), True)(0))
+                    If trvGebiete.Nodes.Find(BaseClasses.clsGlobalFunctions.FormatGUID_Std(_ListView_LoadedGUID), True).Length > 0 Then
+                        Call TreeView_UpdateNodeChilds(trvGebiete.Nodes.Find(BaseClasses.clsGlobalFunctions.FormatGUID_Std(_ListView_LoadedGUID), True)(0))
                     End If
 
             End Select
@@ -374,7 +374,7 @@ Partial Public Class Gebiete_Tree
 
         dtaOrtsdaten = CType(trvGebiete.SelectedNode.Tag, Tag_Ortsdaten)
 
-        strGUID = clsGlobalFunctions.FormatGUID_Std(dtaOrtsdaten.GUID_Ort)
+        strGUID = BaseClasses.clsGlobalFunctions.FormatGUID_Std(dtaOrtsdaten.GUID_Ort)
 
         If Not Me.CanRead(strGUID, False) Then Return
 
@@ -432,7 +432,7 @@ Partial Public Class Gebiete_Tree
             dtaOrtsdaten = CType(trvGebiete.SelectedNode.Tag, Tag_Ortsdaten)
 
 
-            strCurrentGUID = clsGlobalFunctions.FormatGUID_Std(dtaOrtsdaten.GUID_Ort)
+            strCurrentGUID = BaseClasses.clsGlobalFunctions.FormatGUID_Std(dtaOrtsdaten.GUID_Ort)
 
             colGUID_Ort = TryCast(e.Data.GetData("Microsoft.VisualBasic.Collection"), Collection)
 
@@ -486,7 +486,7 @@ Partial Public Class Gebiete_Tree
 
 
             'Wenn als Parent die gleiche GUID eingegeben wurde, dann nix machen
-            If clsGlobalFunctions.GUID_Equal(strParentTest, strCurrentGUID) Then
+            If BaseClasses.clsGlobalFunctions.GUID_Equal(strParentTest, strCurrentGUID) Then
                 trvGebiete.SelectedNode = Nothing
                 Call Me.GridGroupingControl.Focus()
                 _TreeView_NoSelectionLoad = False
@@ -526,7 +526,7 @@ Partial Public Class Gebiete_Tree
             'Verschieben
             For i = 1 To colGUID_Ort.Count
 
-                If clsGlobalFunctions.GUID_Empty(colGUID_Ort.Item(i).ToString) Then Continue For
+                If BaseClasses.clsGlobalFunctions.GUID_Empty(colGUID_Ort.Item(i).ToString) Then Continue For
 
 
                 ' Places rejected by CanBeParent are skipped silently. The rest of the selection
@@ -539,11 +539,11 @@ Partial Public Class Gebiete_Tree
                 ' region comparison below uses it for every moved place. It is cleared when it
                 ' already equals the target, so no region check runs.
                 If strOldParent.Trim = "" Then
-                    strOldParent = clsGlobalFunctions.NZ(_App.Database.DLookup("GUID_Parent",
+                    strOldParent = BaseClasses.clsGlobalFunctions.NZ(_App.Database.DLookup("GUID_Parent",
                                                                                "tblGeometrie",
-                                                                               "GUID_Ort=" & clsGlobalFunctions.FormatGUID(colGUID_Ort.Item(i).ToString, _App.Database.OLEDBConnection, ",", True)), "").ToString
+                                                                               "GUID_Ort=" & BaseClasses.clsGlobalFunctions.FormatGUID(colGUID_Ort.Item(i).ToString, _App.Database.OLEDBConnection, ",", True)), "").ToString
 
-                    If clsGlobalFunctions.GUID_Equal(strOldParent, strCurrentGUID) Then strOldParent = ""
+                    If BaseClasses.clsGlobalFunctions.GUID_Equal(strOldParent, strCurrentGUID) Then strOldParent = ""
                 End If
 
                 lstMoveOrte.Add(colGUID_Ort.Item(i))
@@ -562,7 +562,7 @@ Partial Public Class Gebiete_Tree
 
 
             'Prüfen, ob das hinzufügen der Regionen gewollt ist (Prozedere wurde im alten Code nicht gemacht!)
-            If strOldParent.Trim <> "" And strCurrentGUID.Trim <> "" And clsGlobalFunctions.GUID_Equal(strOldParent.Trim, strCurrentGUID.Trim) = False Then
+            If strOldParent.Trim <> "" And strCurrentGUID.Trim <> "" And BaseClasses.clsGlobalFunctions.GUID_Equal(strOldParent.Trim, strCurrentGUID.Trim) = False Then
 
 
                 ' Yes copies the regions the old folder passed on but the new one does not. No
@@ -613,14 +613,14 @@ Partial Public Class Gebiete_Tree
 
 
             'Beim DragDrop kommt die Aktualisierung bereits von Außen...
-            If trvGebiete.Nodes.Find(clsGlobalFunctions.FormatGUID_Std(_ListView_LoadedGUID), True).Length > 0 Then
+            If trvGebiete.Nodes.Find(BaseClasses.clsGlobalFunctions.FormatGUID_Std(_ListView_LoadedGUID), True).Length > 0 Then
                 ' The list is reloaded only when the folder it shows is still found in the tree.
-                Call Me.ListView_Load(CType(trvGebiete.Nodes.Find(clsGlobalFunctions.FormatGUID_Std(_ListView_LoadedGUID), True)(0).Tag, Tag_Ortsdaten).GUID_Ort, True)
+                Call Me.ListView_Load(CType(trvGebiete.Nodes.Find(BaseClasses.clsGlobalFunctions.FormatGUID_Std(_ListView_LoadedGUID), True)(0).Tag, Tag_Ortsdaten).GUID_Ort, True)
             End If
 
-            Call TreeView_UpdateNodeChilds(trvGebiete.Nodes.Find(clsGlobalFunctions.FormatGUID_Std(strCurrentGUID), True)(0))
-            If trvGebiete.Nodes.Find(clsGlobalFunctions.FormatGUID_Std(strOldParent), True).Length > 0 Then
-                Call TreeView_UpdateNodeChilds(trvGebiete.Nodes.Find(clsGlobalFunctions.FormatGUID_Std(strOldParent), True)(0))
+            Call TreeView_UpdateNodeChilds(trvGebiete.Nodes.Find(BaseClasses.clsGlobalFunctions.FormatGUID_Std(strCurrentGUID), True)(0))
+            If trvGebiete.Nodes.Find(BaseClasses.clsGlobalFunctions.FormatGUID_Std(strOldParent), True).Length > 0 Then
+                Call TreeView_UpdateNodeChilds(trvGebiete.Nodes.Find(BaseClasses.clsGlobalFunctions.FormatGUID_Std(strOldParent), True)(0))
             End If
 
 

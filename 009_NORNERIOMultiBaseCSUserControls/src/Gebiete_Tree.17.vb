@@ -128,7 +128,7 @@ Partial Public Class Gebiete_Tree
             ' The two search entries are shown only for SQLite and Postgres databases. Enabled is
             ' still set separately, so the selection rule applies once they are visible.
             Select Case Application.Database.DBMS
-                Case eDBMS.SQLite, eDBMS.Postgres
+                Case eDBMS.eSQLite, eDBMS.Postgres
                     o.DropDownItems(cCMenu_List_SearchIdenticalOrte.ToString).Visible = True
                 Case Else
                     o.DropDownItems(cCMenu_List_SearchIdenticalOrte.ToString).Visible = False
@@ -136,7 +136,7 @@ Partial Public Class Gebiete_Tree
             o.DropDownItems(cCMenu_List_SearchIdenticalOrte.ToString).Enabled = GridGroupingControl.Table.SelectedRecords.Count > 0
 
             Select Case Application.Database.DBMS
-                Case eDBMS.SQLite, eDBMS.Postgres
+                Case eDBMS.eSQLite, eDBMS.Postgres
                     o.DropDownItems(cCMenu_List_SearchNearOrte.ToString).Visible = True
                 Case Else
                     o.DropDownItems(cCMenu_List_SearchNearOrte.ToString).Visible = False

@@ -94,7 +94,7 @@ Partial Public Class Gebiete_Tree
     End Sub
 
     Private Sub Pfadleiste_Load(sGUID_Ort As String)
-        Dim All As List(Of clsFunctions.udtOrtsdatenSimple) = _App.NetObjects.Functions.GetAllParentsOrteListData(sGUID_Ort, _App, True, True)
+        Dim All As List(Of BaseClasses.clsFunctions.udtOrtsdatenSimple) = _App.NetObjects.Functions.GetAllParentsOrteListData(sGUID_Ort, _App, True, True)
         Dim LastBar As Bar = Nothing
         Dim ParentBar As Bar = Nothing
 
@@ -104,7 +104,7 @@ Partial Public Class Gebiete_Tree
         ' before. Item 0 therefore ends up as the innermost bar, and that bar is the one selected.
         For i As Integer = All.Count - 1 To 0 Step -1
             Dim Bar2 As New Bar(All.Item(i).Ortsbezeichnung)
-            Bar2.Tag = clsGlobalFunctions.FormatGUID_Std(All.Item(i).GUID_Ort)
+            Bar2.Tag = BaseClasses.clsGlobalFunctions.FormatGUID_Std(All.Item(i).GUID_Ort)
             LastBar = Bar2
 
             If NavigationView.Bars.Count = 0 Then
@@ -136,7 +136,7 @@ Partial Public Class Gebiete_Tree
         Pfadleiste_Load(sGUID_Ort)
 
         '---Data already loaded ?
-        If clsGlobalFunctions.GUID_Equal(_ListView_LoadedGUID, sGUID_Ort) And (ForceReload = False) Then GoTo ExitSub
+        If BaseClasses.clsGlobalFunctions.GUID_Equal(_ListView_LoadedGUID, sGUID_Ort) And (ForceReload = False) Then GoTo ExitSub
         Me.UseWaitCursor = True
         Me.Cursor = Cursors.WaitCursor
 
@@ -144,7 +144,7 @@ Partial Public Class Gebiete_Tree
         GridGroupingControl.BeginUpdate()
         ' A forced reload of the same site keeps scroll position, filter text and selection.
         ' Moving to another site starts at the top with an empty filter and nothing selected.
-        If clsGlobalFunctions.GUID_Equal(sGUID_Ort, _ListView_LoadedGUID) Then
+        If BaseClasses.clsGlobalFunctions.GUID_Equal(sGUID_Ort, _ListView_LoadedGUID) Then
             CurrentRowIndex = GridGroupingControl.TableControl.TopRowIndex
             FilterText = SimpleFilterBar.FilterText
             SelectedGUIDs = ListView_SelectedGUID_Ort(True)
@@ -155,7 +155,7 @@ Partial Public Class Gebiete_Tree
         ' so the grid has been bound once before the real source is set.
         If GridGroupingControl.DataSource Is Nothing Then
             _App.NetObjects.ComboBoxDatasets.GUID_Parent = System.Guid.Empty.ToString
-            GridGroupingControl.DataSource = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Gebiete, True, 0, clsEnums.eAddInType.None, "", "")
+            GridGroupingControl.DataSource = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Gebiete, True, 0, clsEnums.eAddInType.Unbekannt, "", "")
             GridGroupingControl.DataSource = Nothing
         End If
 
@@ -172,7 +172,7 @@ Partial Public Class Gebiete_Tree
             _DataTable_List = Nothing
         End If
 
-        _DataTable_List = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Gebiete, True, 0, clsEnums.eAddInType.None, "", "")
+        _DataTable_List = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Gebiete, True, 0, clsEnums.eAddInType.Unbekannt, "", "")
 
         _App.Database.InUse = False
 
@@ -181,7 +181,7 @@ Partial Public Class Gebiete_Tree
             .FilterText = FilterText
             .SetDataTable(_DataTable_List, True)
             .ExcludeColumns = New List(Of String)(New String() {"SynonymeNummer", "LockedItems", "Flag_Group", "Flag_Group_Sort", "Geometrietyp", "GUID_Ort", "ID_Owner", "ID_Verwendung"})
-            .HeaderDescription = clsGlobalFunctions.FormatTausendertrennzeichen(SimpleFilterBar.BindingSource.Count) & " Treffer"
+            .HeaderDescription = BaseClasses.clsGlobalFunctions.FormatTausendertrennzeichen(SimpleFilterBar.BindingSource.Count) & " Treffer"
         End With
 
 
@@ -249,7 +249,7 @@ Partial Public Class Gebiete_Tree
 
         ' The loaded GUID is stored only after a full bind. The early exit above can only match a
         ' site whose list was really built.
-        _ListView_LoadedGUID = clsGlobalFunctions.FormatGUID_Std(sGUID_Ort)
+        _ListView_LoadedGUID = BaseClasses.clsGlobalFunctions.FormatGUID_Std(sGUID_Ort)
 
         '---Select?
         GridGroupingControl.Table.SelectedRecords.Clear()
@@ -339,8 +339,8 @@ ExitSub:
                 End If
 
                 For Each sGUID_Ort As String In GUIDs
-                    If Me(clsGlobalFunctions.FormatGUID_Std(sGUID_Ort), False) Then
-                        Ort = New clsOrt(_App, clsGlobalFunctions.FormatGUID_Std(sGUID_Ort), False)
+                    If Me(BaseClasses.clsGlobalFunctions.FormatGUID_Std(sGUID_Ort), False) Then
+                        Ort = New clsOrt(_App, BaseClasses.clsGlobalFunctions.FormatGUID_Std(sGUID_Ort), False)
                         ' SelectedValues is zero-based, so item i - 1 is read. Non-numeric values
                         ' are ignored.
                         For i = 1 To frm.SelectedValues.Count
@@ -377,8 +377,8 @@ Exitfunc:
             For Each sGUID_Ort As String In sGUIDs_Ort
                 ' Entries for which this check is False are skipped and do not change the return
                 ' value.
-                If Me(clsGlobalFunctions.FormatGUID_Std(sGUID_Ort), False) Then
-                    Ort = New clsOrt(_App, clsGlobalFunctions.FormatGUID_Std(sGUID_Ort), False)
+                If Me(BaseClasses.clsGlobalFunctions.FormatGUID_Std(sGUID_Ort), False) Then
+                    Ort = New clsOrt(_App, BaseClasses.clsGlobalFunctions.FormatGUID_Std(sGUID_Ort), False)
                     Ort.ID_Verwendung = NewVerwendung
                     ' The list and tree rows are updated only after a successful Store. A failed
                     ' Store makes the result False, but the loop still goes on with the remaining
@@ -441,8 +441,8 @@ Exitfunc:
                 End If
             End If
 
-            If Me.CanDelete(clsGlobalFunctions.FormatGUID_Std(sGUID_Ort), False) Then
-                Ort = New clsOrt(_App, clsGlobalFunctions.FormatGUID_Std(sGUID_Ort), False)
+            If Me.CanDelete(BaseClasses.clsGlobalFunctions.FormatGUID_Std(sGUID_Ort), False) Then
+                Ort = New clsOrt(_App, BaseClasses.clsGlobalFunctions.FormatGUID_Std(sGUID_Ort), False)
                 ' Only sites with a zero use-status sum are deleted. Others are skipped without a
                 ' message, even if CanDelete allowed them.
                 If Ort.UseStatus.Sum = 0 Then

@@ -50,7 +50,7 @@ Partial Public Class Gebiete_Tree
 
     Private Const cRegistryName As String = "UserControls.Gebiete_Tree"
     Private _App As clsApplication
-    Private _Func As clsFunctions
+    Private _Func As BaseClasses.clsFunctions
 
     Private _Ort As clsOrt
 

@@ -24,7 +24,7 @@ Partial Public Class Gruppenbeobachtung
         If _BeobachtungGroupBasis Is Nothing Then Exit Sub
         If Not CanEditGroup Then Exit Sub
 
-        If Not clsGlobalFunctions.GUID_Equal(GUID_Ort, New_GUID_Ort) Then flagwerterfasst = True
+        If Not BaseClasses.clsGlobalFunctions.GUID_Equal(GUID_Ort, New_GUID_Ort) Then flagwerterfasst = True
 
         If Not Flag_Basisort = New_Flag_Basisort Then
             flagwerterfasst = True
@@ -41,13 +41,13 @@ Partial Public Class Gruppenbeobachtung
         Me.UseWaitCursor = True
         Me.Cursor = Cursors.WaitCursor
 
-        _GUID_Ort = clsGlobalFunctions.FormatGUID_Std(New_GUID_Ort)
+        _GUID_Ort = BaseClasses.clsGlobalFunctions.FormatGUID_Std(New_GUID_Ort)
         _Flag_Basisort = New_Flag_Basisort
 
         ' Clearing the site empties only the synonym/number field; all other location fields keep
         ' their values. The wait cursor has to be reset here because this exit skips the reset at
         ' the end.
-        If clsGlobalFunctions.GUID_Empty(GUID_Ort) Then
+        If BaseClasses.clsGlobalFunctions.GUID_Empty(GUID_Ort) Then
             txtSynonymeNummer.Value = ""
             RefreshEnabled()
             Me.UseWaitCursor = False
@@ -157,7 +157,7 @@ Partial Public Class Gruppenbeobachtung
     ''' </summary>
     Private Sub RefreshEnabled()
 
-        If Not clsGlobalFunctions.GUID_Empty(GUID_Ort) Then
+        If Not BaseClasses.clsGlobalFunctions.GUID_Empty(GUID_Ort) Then
             If Flag_Basisort = False Then
                 HeaderOrt.ValuesPrimary.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.ObjektLink_Svg)
             Else
@@ -186,7 +186,7 @@ Partial Public Class Gruppenbeobachtung
         txtOrtsbezeichnung.IsButtonEnabled = CanEditGroup
         ' With a linked site that is not a base site, the location name stays read-only. With a
         ' base site, or with no site at all, it follows the edit rights alone.
-        If clsGlobalFunctions.GUID_Empty(GUID_Ort) Then
+        If BaseClasses.clsGlobalFunctions.GUID_Empty(GUID_Ort) Then
             txtOrtsbezeichnung.IsReadOnly = Not CanEditOrtData Or Not CanEditGroup
         Else
             txtOrtsbezeichnung.IsReadOnly = Not CanEditOrtData Or Not CanEditGroup Or Not Flag_Basisort

@@ -114,7 +114,7 @@ Partial Public Class Gruppenbeobachtung
     For Each tmpRecord In GridGroupingControl.Table.Records
       Dim tmp = tmpRecord.GetData().Item(_FieldName_GUID_Daten)
 
-      If clsGlobalFunctions.GUID_Equal(tmp.ToString, GUID_Daten) Then
+      If BaseClasses.clsGlobalFunctions.GUID_Equal(tmp.ToString, GUID_Daten) Then
         tmpRecord.SetSelected(True)
         tmpRecord.SetCurrent(True)
         blnFound = True

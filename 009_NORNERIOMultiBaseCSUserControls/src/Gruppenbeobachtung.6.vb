@@ -27,11 +27,11 @@ Partial Public Class Gruppenbeobachtung
                 o = s.Tag
             End If
 
-            If Not IsNumber(o) Then
+            If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(o) Then
                 Return
             End If
         Else
-            If Not IsNumber(sTag) Then
+            If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(sTag) Then
                 Return
             Else
                 o = sTag
@@ -126,10 +126,10 @@ Partial Public Class Gruppenbeobachtung
                 Dim iHoehe As Integer = 0
                 Dim iToleranz As Integer = 0
 
-                If IsNumber(txtHoehe.Value.Trim) Then
+                If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(txtHoehe.Value.Trim) Then
                     iHoehe = CInt(txtHoehe.Value.Trim)
                 End If
-                If IsNumber(txtToleranz.Value.Trim) Then
+                If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(txtToleranz.Value.Trim) Then
                     iToleranz = CInt(txtToleranz.Value.Trim)
                 End If
 

@@ -216,7 +216,7 @@ Partial Public Class Gruppenbeobachtung
             ' form before it is passed on.
             Dim GUID As String = GridGroupingControl.Table.SelectedRecords(i).Record(GridGroupingControl.Column_DataBaseFieldName("GUID_Daten")).ToString
 
-            GUIDs_Daten.Add(clsGlobalFunctions.FormatGUID_Std(GUID))
+            GUIDs_Daten.Add(BaseClasses.clsGlobalFunctions.FormatGUID_Std(GUID))
         Next
 
         Me.Cursor = Cursors.Default
@@ -388,7 +388,7 @@ Partial Public Class Gruppenbeobachtung
 
             ' Loading the group that is already shown does nothing unless Force is set, and
             ' nothing is saved then either.
-            If clsGlobalFunctions.GUID_Equal(_BeobachtungGroupBasis.GUID_Group, GUID_Group) And Not Force Then
+            If BaseClasses.clsGlobalFunctions.GUID_Equal(_BeobachtungGroupBasis.GUID_Group, GUID_Group) And Not Force Then
                 Me.UseWaitCursor = False
                 Me.Cursor = Cursors.Default
                 Exit Sub
@@ -465,7 +465,7 @@ Partial Public Class Gruppenbeobachtung
                     ' in its table, so a removed default is not assigned.
                     If Optionen.Actions.UseDefaultBeobachter Then
                         If _App.NetObjects.Access.DCount(.OLEDBConnection, "*", _
-                            "tblBeobachter", "GUID_Beobachter=" & clsGlobalFunctions.FormatGUID(Optionen.Actions.GUID_DefaultBeobachter, .OLEDBConnection, ",", True), _
+                            "tblBeobachter", "GUID_Beobachter=" & BaseClasses.clsGlobalFunctions.FormatGUID(Optionen.Actions.GUID_DefaultBeobachter, .OLEDBConnection, ",", True), _
                             .CommandTimeOut, .OLEDBTransaction, True) > 0 Then
 
                             _BeobachtungGroupBasis.GUID_Beobachter = Optionen.Actions.GUID_DefaultBeobachter.Trim
@@ -476,7 +476,7 @@ Partial Public Class Gruppenbeobachtung
 
                     If Optionen.Actions.UseDefaultHerkunft Then
                         If _App.NetObjects.Access.DCount(.OLEDBConnection, "*", _
-                            "tblHerkunft", "GUID_Herkunft=" & clsGlobalFunctions.FormatGUID(Optionen.Actions.GUID_DefaultHerkunft, .OLEDBConnection, ",", True), _
+                            "tblHerkunft", "GUID_Herkunft=" & BaseClasses.clsGlobalFunctions.FormatGUID(Optionen.Actions.GUID_DefaultHerkunft, .OLEDBConnection, ",", True), _
                             .CommandTimeOut, .OLEDBTransaction, True) > 0 Then
 
                             _BeobachtungGroupBasis.GUID_Herkunft = Optionen.Actions.GUID_DefaultHerkunft.Trim
@@ -549,7 +549,7 @@ Partial Public Class Gruppenbeobachtung
         End If
 
         ' The list always shows only the records of the current GUID_Group.
-        _Beobachtungen.WhereClause = "GUID_Group=" & clsGlobalFunctions.FormatGUID(GUID_Group, _App.Database.OLEDBConnection, ",", True)
+        _Beobachtungen.WhereClause = "GUID_Group=" & BaseClasses.clsGlobalFunctions.FormatGUID(GUID_Group, _App.Database.OLEDBConnection, ",", True)
 
         Dim Data As DataSet = _Beobachtungen.Dataset
 

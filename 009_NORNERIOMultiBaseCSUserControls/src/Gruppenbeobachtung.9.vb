@@ -109,9 +109,9 @@ Partial Public Class Gruppenbeobachtung
 
             ' The synonym and the number are looked up only when a site is linked and the option
             ' is on. NZ turns a missing row into "".
-            If clsGlobalFunctions.GUID_Empty(_BeobachtungGroupBasis.GUID_Ort) = False AndAlso Optionen.ViewControlSettings.IsSynonymeNummer = True Then
-                SamplingNumber = clsGlobalFunctions.NZ(Application.Database.DLookup("Nummer", "tblGeometrie", "GUID_Ort=" & clsGlobalFunctions.FormatGUID(_BeobachtungGroupBasis.GUID_Ort, _App.Database.OLEDBConnection, ",", True)), "")
-                Synonyme = clsGlobalFunctions.NZ(Application.Database.DLookup("Synonyme", "tblGeometrie", "GUID_Ort=" & clsGlobalFunctions.FormatGUID(_BeobachtungGroupBasis.GUID_Ort, _App.Database.OLEDBConnection, ",", True)), "")
+            If BaseClasses.clsGlobalFunctions.GUID_Empty(_BeobachtungGroupBasis.GUID_Ort) = False AndAlso Optionen.ViewControlSettings.IsSynonymeNummer = True Then
+                SamplingNumber = BaseClasses.clsGlobalFunctions.NZ(Application.Database.DLookup("Nummer", "tblGeometrie", "GUID_Ort=" & BaseClasses.clsGlobalFunctions.FormatGUID(_BeobachtungGroupBasis.GUID_Ort, _App.Database.OLEDBConnection, ",", True)), "")
+                Synonyme = BaseClasses.clsGlobalFunctions.NZ(Application.Database.DLookup("Synonyme", "tblGeometrie", "GUID_Ort=" & BaseClasses.clsGlobalFunctions.FormatGUID(_BeobachtungGroupBasis.GUID_Ort, _App.Database.OLEDBConnection, ",", True)), "")
             Else
                 SamplingNumber = ""
                 Synonyme = ""
@@ -397,7 +397,7 @@ Partial Public Class Gruppenbeobachtung
             If Item.ToString.Trim = "" Then
                 Continue For
             Else
-                Result = BeobachtungenEditDaten.SaveData(clsEnums.eEditDataField.Quellenangabe, clsGlobalFunctions.FormatGUID_Std(Item.ToString), clsBeobachtungenEdit.eSpecialFunctions.None, "", "")
+                Result = BeobachtungenEditDaten.SaveData(clsEnums.eEditDataField.Quellenangabe, BaseClasses.clsGlobalFunctions.FormatGUID_Std(Item.ToString), clsBeobachtungenEdit.eSpecialFunctions.None, "", "")
             End If
 
         Next Item
@@ -483,12 +483,12 @@ Partial Public Class Gruppenbeobachtung
         ' non-empty and differs from the synonym after trimming, ignoring case: Synonyme "A12"
         ' with Nummer "a12" gives "A12", and with Nummer "7" gives "A12 / 7".
         LAEA_Text.Clear()
-        LAEA_Text.Append(clsGlobalFunctions.NZ(Synonyme, "").ToString.Trim)
-        If clsGlobalFunctions.NZ(Nummer, "").ToString.Trim <> "" AndAlso clsGlobalFunctions.NZ(Nummer, "").ToString.Trim.ToLower <> clsGlobalFunctions.NZ(Synonyme, "").ToString.Trim.ToLower Then
+        LAEA_Text.Append(BaseClasses.clsGlobalFunctions.NZ(Synonyme, "").ToString.Trim)
+        If BaseClasses.clsGlobalFunctions.NZ(Nummer, "").ToString.Trim <> "" AndAlso BaseClasses.clsGlobalFunctions.NZ(Nummer, "").ToString.Trim.ToLower <> BaseClasses.clsGlobalFunctions.NZ(Synonyme, "").ToString.Trim.ToLower Then
             If LAEA_Text.Length > 0 Then
                 LAEA_Text.Append(" / ")
             End If
-            LAEA_Text.Append(clsGlobalFunctions.NZ(Nummer, "").ToString.Trim)
+            LAEA_Text.Append(BaseClasses.clsGlobalFunctions.NZ(Nummer, "").ToString.Trim)
         End If
         txtSynonymeNummer.Value = LAEA_Text.ToString
 

@@ -195,7 +195,7 @@ Partial Class Gruppenbeobachtung
         Me.GridGroupingControl.ColumnMinWidth = 100
         Me.GridGroupingControl.Dock = System.Windows.Forms.DockStyle.Fill
         Me.GridGroupingControl.ExcludeColumns = CType(resources.GetObject("GridGroupingControl.ExcludeColumns"), System.Collections.Generic.List(Of String))
-        Me.GridGroupingControl.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.OnMultipleColumns
+        Me.GridGroupingControl.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.Simple
         Me.GridGroupingControl.HeaderTextColor = System.Drawing.Color.Black
         Me.GridGroupingControl.InternContextmenuOnHeaders_Enabled = False
         Me.GridGroupingControl.InternContextmenuOnHeaders_ShowColumnSchema = False
@@ -216,8 +216,8 @@ Partial Class Gruppenbeobachtung
         Me.GridGroupingControl.IsUseGridLines = False
         Me.GridGroupingControl.IsUseInternColumnRemove = False
         Me.GridGroupingControl.IsUseInternColumnSelection = False
-        Me.GridGroupingControl.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.Font_9_CalibriLight
-        Me.GridGroupingControl.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.Size_24
+        Me.GridGroupingControl.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.MicrosoftSansSerif
+        Me.GridGroupingControl.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.Medium
         Me.GridGroupingControl.Location = New System.Drawing.Point(0, 0)
         Me.GridGroupingControl.MaxRowsFilterBar = 50000
         Me.GridGroupingControl.MultiSelect = True
@@ -348,12 +348,12 @@ Partial Class Gruppenbeobachtung
         Me.txtShapeInfo.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtShapeInfo.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtShapeInfo.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtShapeInfo.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtShapeInfo.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtShapeInfo.ButtonImageUser = Nothing
         Me.txtShapeInfo.ButtonTabStop = False
         Me.txtShapeInfo.ButtonToolTip = ""
         Me.txtShapeInfo.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtShapeInfo.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckForDistinctValues
+        Me.txtShapeInfo.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtShapeInfo.ContextMenuInt = Nothing
         Me.txtShapeInfo.DisplayMember = ""
         Me.txtShapeInfo.DisplayText = ""
@@ -403,7 +403,7 @@ Partial Class Gruppenbeobachtung
         Me.txtShapeInfo.TextColor = System.Drawing.Color.Black
         Me.txtShapeInfo.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtShapeInfo.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtShapeInfo.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtShapeInfo.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtShapeInfo.Value = ""
         Me.txtShapeInfo.ValueMember = ""
         '
@@ -424,12 +424,12 @@ Partial Class Gruppenbeobachtung
         Me.txtLAEA.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtLAEA.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtLAEA.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtLAEA.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtLAEA.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtLAEA.ButtonImageUser = Nothing
         Me.txtLAEA.ButtonTabStop = False
         Me.txtLAEA.ButtonToolTip = ""
         Me.txtLAEA.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtLAEA.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckForDistinctValues
+        Me.txtLAEA.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtLAEA.ContextMenuInt = Nothing
         Me.txtLAEA.DisplayMember = ""
         Me.txtLAEA.DisplayText = ""
@@ -479,7 +479,7 @@ Partial Class Gruppenbeobachtung
         Me.txtLAEA.TextColor = System.Drawing.Color.Black
         Me.txtLAEA.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtLAEA.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtLAEA.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtLAEA.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtLAEA.Value = ""
         Me.txtLAEA.ValueMember = ""
         '
@@ -491,12 +491,12 @@ Partial Class Gruppenbeobachtung
         Me.txtMTB.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtMTB.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtMTB.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtMTB.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtMTB.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtMTB.ButtonImageUser = Nothing
         Me.txtMTB.ButtonTabStop = False
         Me.txtMTB.ButtonToolTip = ""
         Me.txtMTB.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtMTB.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckForDistinctValues
+        Me.txtMTB.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtMTB.ContextMenuInt = Nothing
         Me.txtMTB.DisplayMember = ""
         Me.txtMTB.DisplayText = ""
@@ -546,7 +546,7 @@ Partial Class Gruppenbeobachtung
         Me.txtMTB.TextColor = System.Drawing.Color.Black
         Me.txtMTB.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtMTB.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtMTB.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtMTB.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtMTB.Value = ""
         Me.txtMTB.ValueMember = ""
         '
@@ -558,12 +558,12 @@ Partial Class Gruppenbeobachtung
         Me.txtY.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtY.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtY.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtY.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtY.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtY.ButtonImageUser = Nothing
         Me.txtY.ButtonTabStop = False
         Me.txtY.ButtonToolTip = ""
         Me.txtY.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtY.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckForDistinctValues
+        Me.txtY.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtY.ContextMenuInt = Nothing
         Me.txtY.DisplayMember = ""
         Me.txtY.DisplayText = ""
@@ -613,7 +613,7 @@ Partial Class Gruppenbeobachtung
         Me.txtY.TextColor = System.Drawing.Color.Black
         Me.txtY.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtY.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtY.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtY.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtY.Value = ""
         Me.txtY.ValueMember = ""
         '
@@ -625,12 +625,12 @@ Partial Class Gruppenbeobachtung
         Me.txtX.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtX.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtX.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtX.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtX.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtX.ButtonImageUser = Nothing
         Me.txtX.ButtonTabStop = False
         Me.txtX.ButtonToolTip = ""
         Me.txtX.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtX.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckForDistinctValues
+        Me.txtX.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtX.ContextMenuInt = Nothing
         Me.txtX.DisplayMember = ""
         Me.txtX.DisplayText = ""
@@ -680,7 +680,7 @@ Partial Class Gruppenbeobachtung
         Me.txtX.TextColor = System.Drawing.Color.Black
         Me.txtX.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtX.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtX.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtX.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtX.Value = ""
         Me.txtX.ValueMember = ""
         '
@@ -692,12 +692,12 @@ Partial Class Gruppenbeobachtung
         Me.txtOrtsbezeichnung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtOrtsbezeichnung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtOrtsbezeichnung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtOrtsbezeichnung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtOrtsbezeichnung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtOrtsbezeichnung.ButtonImageUser = Nothing
         Me.txtOrtsbezeichnung.ButtonTabStop = False
         Me.txtOrtsbezeichnung.ButtonToolTip = "Fundort suchen..."
         Me.txtOrtsbezeichnung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtOrtsbezeichnung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckForDistinctValues
+        Me.txtOrtsbezeichnung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.tlpOrt.SetColumnSpan(Me.txtOrtsbezeichnung, 3)
         Me.txtOrtsbezeichnung.ContextMenuInt = Nothing
         Me.txtOrtsbezeichnung.DisplayMember = ""
@@ -747,7 +747,7 @@ Partial Class Gruppenbeobachtung
         Me.txtOrtsbezeichnung.TextColor = System.Drawing.Color.Black
         Me.txtOrtsbezeichnung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtOrtsbezeichnung.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtOrtsbezeichnung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtOrtsbezeichnung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtOrtsbezeichnung.Value = ""
         Me.txtOrtsbezeichnung.ValueMember = ""
         '
@@ -759,12 +759,12 @@ Partial Class Gruppenbeobachtung
         Me.txtHoehe.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtHoehe.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtHoehe.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtHoehe.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtHoehe.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtHoehe.ButtonImageUser = Nothing
         Me.txtHoehe.ButtonTabStop = False
         Me.txtHoehe.ButtonToolTip = "Höhe ermitteln..."
         Me.txtHoehe.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtHoehe.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckForDistinctValues
+        Me.txtHoehe.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.tlpOrt.SetColumnSpan(Me.txtHoehe, 3)
         Me.txtHoehe.ContextMenuInt = Nothing
         Me.txtHoehe.DisplayMember = ""
@@ -814,7 +814,7 @@ Partial Class Gruppenbeobachtung
         Me.txtHoehe.TextColor = System.Drawing.Color.Black
         Me.txtHoehe.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtHoehe.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtHoehe.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtHoehe.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtHoehe.Value = ""
         Me.txtHoehe.ValueMember = ""
         '
@@ -1467,12 +1467,12 @@ Partial Class Gruppenbeobachtung
         Me.txtWeitereBeobachter.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtWeitereBeobachter.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtWeitereBeobachter.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtWeitereBeobachter.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtWeitereBeobachter.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtWeitereBeobachter.ButtonImageUser = Nothing
         Me.txtWeitereBeobachter.ButtonTabStop = False
         Me.txtWeitereBeobachter.ButtonToolTip = ""
         Me.txtWeitereBeobachter.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtWeitereBeobachter.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckForDistinctValues
+        Me.txtWeitereBeobachter.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.tlpAllgemein.SetColumnSpan(Me.txtWeitereBeobachter, 3)
         Me.txtWeitereBeobachter.ContextMenuInt = Nothing
         Me.txtWeitereBeobachter.DisplayMember = ""
@@ -1522,7 +1522,7 @@ Partial Class Gruppenbeobachtung
         Me.txtWeitereBeobachter.TextColor = System.Drawing.Color.Black
         Me.txtWeitereBeobachter.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtWeitereBeobachter.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtWeitereBeobachter.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtWeitereBeobachter.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtWeitereBeobachter.Value = ""
         Me.txtWeitereBeobachter.ValueMember = ""
         '
@@ -1543,12 +1543,12 @@ Partial Class Gruppenbeobachtung
         Me.txtMonat.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtMonat.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtMonat.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtMonat.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtMonat.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtMonat.ButtonImageUser = Nothing
         Me.txtMonat.ButtonTabStop = False
         Me.txtMonat.ButtonToolTip = ""
         Me.txtMonat.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtMonat.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckForDistinctValues
+        Me.txtMonat.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtMonat.ContextMenuInt = Nothing
         Me.txtMonat.DisplayMember = ""
         Me.txtMonat.DisplayText = ""
@@ -1597,7 +1597,7 @@ Partial Class Gruppenbeobachtung
         Me.txtMonat.TextColor = System.Drawing.Color.Black
         Me.txtMonat.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtMonat.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtMonat.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtMonat.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtMonat.Value = ""
         Me.txtMonat.ValueMember = ""
         '
@@ -1847,12 +1847,12 @@ Partial Class Gruppenbeobachtung
         Me.txtDatum.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtDatum.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtDatum.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtDatum.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtDatum.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtDatum.ButtonImageUser = Nothing
         Me.txtDatum.ButtonTabStop = False
         Me.txtDatum.ButtonToolTip = ""
         Me.txtDatum.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtDatum.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckForDistinctValues
+        Me.txtDatum.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtDatum.ContextMenuInt = Nothing
         Me.txtDatum.DisplayMember = ""
         Me.txtDatum.DisplayText = ""
@@ -1899,7 +1899,7 @@ Partial Class Gruppenbeobachtung
         Me.txtDatum.TextColor = System.Drawing.Color.Black
         Me.txtDatum.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtDatum.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtDatum.Type = NORNERIO.Standard.Controls.Eingabe.eType.DateBox
+        Me.txtDatum.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtDatum.Value = ""
         Me.txtDatum.ValueMember = ""
         '
@@ -1920,12 +1920,12 @@ Partial Class Gruppenbeobachtung
         Me.txtSynonymeNummer.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtSynonymeNummer.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtSynonymeNummer.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtSynonymeNummer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtSynonymeNummer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtSynonymeNummer.ButtonImageUser = Nothing
         Me.txtSynonymeNummer.ButtonTabStop = False
         Me.txtSynonymeNummer.ButtonToolTip = ""
         Me.txtSynonymeNummer.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtSynonymeNummer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckForDistinctValues
+        Me.txtSynonymeNummer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.tlpOrt.SetColumnSpan(Me.txtSynonymeNummer, 3)
         Me.txtSynonymeNummer.ContextMenuInt = Nothing
         Me.txtSynonymeNummer.DisplayMember = ""
@@ -1976,7 +1976,7 @@ Partial Class Gruppenbeobachtung
         Me.txtSynonymeNummer.TextColor = System.Drawing.Color.Black
         Me.txtSynonymeNummer.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtSynonymeNummer.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtSynonymeNummer.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtSynonymeNummer.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtSynonymeNummer.Value = ""
         Me.txtSynonymeNummer.ValueMember = ""
         '

@@ -27,7 +27,7 @@ Partial Public Class Gruppenbeobachtung
   Private _App As clsApplication
   Private _BeobachtungGroupBasis As clsBeobachtung
   Private _Beobachtungen As clsBeobachtungen
-  Private _Func As clsFunctions
+  Private _Func As BaseClasses.clsFunctions
   Private _frmSearchOrte As frmSearchOrte
   Private _Fundpunkt As clsFundpunkt
 

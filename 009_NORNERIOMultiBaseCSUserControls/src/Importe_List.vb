@@ -754,9 +754,9 @@ Public Class Importe_List
             ' Year syntax per DBMS; every other DBMS, Access included, uses YEAR(). Example for
             ' 2021 on PostgreSQL: "date_part('year', DateImport)=2021 ".
             Select Case _App.Database.DBMS
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
                     Result.Append("TO_NUMBER(TO_CHAR(DATEIMPORT,'YYYY'))=" & List_Filter_Jahr & " ")
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.PostGreSQL
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                     Result.Append("date_part('year', DateImport)=" & List_Filter_Jahr & " ")
                 Case Else
                     Result.Append("YEAR(DateImport)=" & List_Filter_Jahr & " ")

@@ -364,7 +364,7 @@ Public Class KorrekturElemente
                 ' Both DBMS branches build identical text.
                 Select Case Application.Database.DBMS
 
-                    Case Enums.eDBMS.Oracle
+                    Case Enums.eDBMS.eOracle
                         KorrekturElementeList.WhereClause = "tblKorrekturElemente.ID_Status IN (" & _ID_Status & ") AND " & "tblKorrekturElemente.GUID_Daten=" & Standard.Components.clsGlobalFunctions.FormatGUID(Me.Beobachtung.GUID_Daten, _App.Database.OLEDBConnection, ",", True)
                     Case Else
                         KorrekturElementeList.WhereClause = "tblKorrekturElemente.ID_Status IN (" & _ID_Status & ") AND " & "tblKorrekturElemente.GUID_Daten=" & Standard.Components.clsGlobalFunctions.FormatGUID(Me.Beobachtung.GUID_Daten, _App.Database.OLEDBConnection, ",", True)
@@ -375,7 +375,7 @@ Public Class KorrekturElemente
 
                 Select Case Application.Database.DBMS
 
-                    Case Enums.eDBMS.Oracle
+                    Case Enums.eDBMS.eOracle
                         KorrekturElementeList.WhereClause = "tblKorrekturElemente.ID_Status IN (" & _ID_Status & ") AND " & "tblKorrekturElemente.GUID_Ort=" & Standard.Components.clsGlobalFunctions.FormatGUID(Ort.GUID_Ort, _App.Database.OLEDBConnection, ",", True)
                     Case Else
                         KorrekturElementeList.WhereClause = "tblKorrekturElemente.ID_Status IN (" & _ID_Status & ") AND " & "tblKorrekturElemente.GUID_Ort=" & Standard.Components.clsGlobalFunctions.FormatGUID(Ort.GUID_Ort, _App.Database.OLEDBConnection, ",", True)

@@ -76,7 +76,7 @@ Partial Class KorrekturInformationen_List
     Me.SimpleFilterBar.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
     Me.SimpleFilterBar.BackColor = System.Drawing.SystemColors.Control
     Me.SimpleFilterBar.BackgroundColor = System.Drawing.SystemColors.Control
-    Me.SimpleFilterBar.DBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.Undefined
+    Me.SimpleFilterBar.DBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt
     Me.SimpleFilterBar.Dock = System.Windows.Forms.DockStyle.Bottom
     Me.SimpleFilterBar.FilterText = ""
     Me.SimpleFilterBar.HeaderDescription = ""
@@ -96,7 +96,7 @@ Partial Class KorrekturInformationen_List
     Me.SimpleFilterBar.ShowFieldSelector = true
     Me.SimpleFilterBar.Size = New System.Drawing.Size(711, 95)
     Me.SimpleFilterBar.TabIndex = 7
-    Me.SimpleFilterBar.WildCardModus = NORNERIO.Standard.Controls.SimpleFilterBar.eWildCardModus.Exactly
+    Me.SimpleFilterBar.WildCardModus = NORNERIO.Standard.Controls.SimpleFilterBar.eWildCardModus.VornUndHinten
     '
     'KorrekturInformationen_List
     '

@@ -14,7 +14,7 @@ Public Class List_Orte
 
 #Region "Programmvariablen"
   Private _App As clsApplication = Nothing
-  Private _Func As clsFunctions = Nothing
+  Private _Func As BaseClasses.clsFunctions = Nothing
   Private _GUIDParent As String = ""
   Private _SQLIN_IDOrtstyp As String = ""
   Private _IsInit As Boolean = False
@@ -36,10 +36,10 @@ Public Class List_Orte
 
 #Region "Eigenschaften"
 
-  Private ReadOnly Property Functions As clsFunctions
+  Private ReadOnly Property Functions As BaseClasses.clsFunctions
     Get
       If _Func Is Nothing Then
-        _Func = New clsFunctions
+        _Func = New BaseClasses.clsFunctions
       End If
       Return _Func
     End Get

@@ -209,7 +209,7 @@ Partial Public Class MapView
     Cursor.Current = Cursors.WaitCursor
     Try
       RaiseEvent StartWait("Lese " & Path.GetFileName(FileName) & "... Bitte warten...")
-      Bestand = clsFunctions.OpenShapeFile(FileName)
+      Bestand = BaseClasses.clsFunctions.OpenShapeFile(FileName)
     Finally
       RaiseEvent EndWait()
       Cursor.Current = _LastCursor
@@ -689,7 +689,7 @@ Partial Public Class MapView
         If Bestand Is Nothing Then
           Try
             If IsShowProgress Then RaiseEvent StartWait("Lese " & Path.GetFileName(strDatei) & "... Bitte warten...")
-            Bestand = clsFunctions.OpenShapeFile(strDatei)
+            Bestand = BaseClasses.clsFunctions.OpenShapeFile(strDatei)
           Finally
             If IsShowProgress Then RaiseEvent EndWait()
           End Try

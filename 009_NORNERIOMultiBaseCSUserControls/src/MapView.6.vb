@@ -205,7 +205,7 @@ Partial Public Class MapView
                                 Geometry = _App.NetObjects.CreatePoint(dLongitude, dLatitude)
                             Else
                                 If NZ(dr("WKB"), "").ToString.Trim <> "" Then
-                                    Geometry = clsFunctions.BinaryToGeometry(dr("WKB"))
+                                    Geometry = BaseClasses.clsFunctions.BinaryToGeometry(dr("WKB"))
                                 Else
                                     If dLongitude <> 0 Or dLatitude <> 0 Then
                                         Geometry = _App.NetObjects.CreatePoint(dLongitude, dLatitude)

@@ -209,7 +209,7 @@ Partial Public Class MapView
             Case eBundeslaender.BRD, eBundeslaender.Mittelgebirge, eBundeslaender.Meer
                 Return sRück
             Case Else
-                Return sRück & " (" & clsGlobalFunctions.GetBundeslandName(oDienst.Bundesland) & ")"
+                Return sRück & " (" & BaseClasses.clsGlobalFunctions.GetBundeslandName(oDienst.Bundesland) & ")"
         End Select
     End Function
 

@@ -19,9 +19,9 @@ Partial Public Class Monitoring
 
         ' A missing data type becomes 0, and a type not listed below leaves the row's cells as
         ' they are.
-        eMonDataType = clsGlobalFunctions.NZ(oRow.Cells("ID_Datentyp").Value, 0)
-        ID_Paramater = clsGlobalFunctions.NZ(oRow.Cells("ID_Parameter").Value, 0)
-        Zeile = clsGlobalFunctions.NZ(oRow.Cells("Zeile").Value, 0)
+        eMonDataType = BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("ID_Datentyp").Value, 0)
+        ID_Paramater = BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("ID_Parameter").Value, 0)
+        Zeile = BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("Zeile").Value, 0)
 
         Select Case eMonDataType
 
@@ -33,13 +33,13 @@ Partial Public Class Monitoring
                 With _App.NetObjects.ComboBoxDatasets
                     Dim oDataTable As DataTable = .StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Combo_FundortTaraFaktoren, True, 0, 0, "ID_Parameter=" & ID_Paramater)
 
-                    If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(clsGlobalFunctions.NZ(oRow.Cells("ID_Referenz").Value, 0)) Then DataIndex_1 = clsGlobalFunctions.NZ(oRow.Cells("ID_Referenz").Value, 0)
+                    If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("ID_Referenz").Value, 0)) Then DataIndex_1 = BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("ID_Referenz").Value, 0)
                     ' A reference missing from the table filtered by this parameter falls back to
                     ' 0, because a combo box cell whose value is not among its items raises the
                     ' grid's DataError.
                     If oDataTable.Select("ID_Referenz=" & DataIndex_1).Length = 0 Then DataIndex_1 = 0
 
-                    Dim Wert As String = clsGlobalFunctions.NZ(oRow.Cells("Wert").Value, "")
+                    Dim Wert As String = BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("Wert").Value, "")
                     Dim oCBCell As DataGridViewComboBoxCell = GetDataGridViewComboBoxCell(oDataTable, .ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Combo_FundortTaraFaktoren), .DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Combo_FundortTaraFaktoren), DataIndex_1.ToString)
                     ' Each row gets its own cell object, so one column can hold a combo box, a
                     ' check box or a text box depending on the row's data type.
@@ -76,10 +76,10 @@ Partial Public Class Monitoring
                             ' CanAdd wins over CanDelete. The add button carries the parameter ID,
                             ' and the delete button carries the row number, with 0 for the unused
                             ' argument.
-                            If clsGlobalFunctions.NZ(oRow.Cells("CanAdd").Value, 0) = 1 Then
+                            If BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("CanAdd").Value, 0) = 1 Then
                                 oRow.Cells("CreateNewItem") = GetDataGridViewButtonCell(ID_Paramater, 0)
                                 oRow.Cells("CreateNewItem").Value = "  +"
-                            ElseIf clsGlobalFunctions.NZ(oRow.Cells("CanDelete").Value, 0) = 1 Then
+                            ElseIf BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("CanDelete").Value, 0) = 1 Then
                                 oRow.Cells("CreateNewItem") = GetDataGridViewButtonCell(0, Zeile)
                                 oRow.Cells("CreateNewItem").Value = "  -"
                             End If
@@ -94,7 +94,7 @@ Partial Public Class Monitoring
                     'Füllt Fundorttaraart als Kombobox
                     Dim oDataTable As DataTable = .StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Combo_FundortTaraFaktoren, True, 0, 0, "ID_Parameter=85")
 
-                    If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(clsGlobalFunctions.NZ(oRow.Cells("Data_1").Value, 0)) Then DataIndex_1 = clsGlobalFunctions.NZ(oRow.Cells("Data_1").Value, 0)
+                    If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("Data_1").Value, 0)) Then DataIndex_1 = BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("Data_1").Value, 0)
                     Dim oCBCell As DataGridViewComboBoxCell = GetDataGridViewComboBoxCell(oDataTable, .ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Combo_FundortTaraFaktoren), .DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Combo_FundortTaraFaktoren), DataIndex_1.ToString)
                     oRow.Cells("Eingabe_1") = oCBCell
                     oRow.Cells("Eingabe_1").Value = DataIndex_1.ToString
@@ -104,25 +104,25 @@ Partial Public Class Monitoring
                     'Füllt Fundorttaraart als Kombobox
                     oDataTable = .StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Combo_TaraFaktorart_AnzahlOderGewicht, True, 0, 0)
 
-                    If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(clsGlobalFunctions.NZ(oRow.Cells("Data_2").Value, 0)) Then DataIndex_1 = clsGlobalFunctions.NZ(oRow.Cells("Data_2").Value, 0)
+                    If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("Data_2").Value, 0)) Then DataIndex_1 = BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("Data_2").Value, 0)
                     oCBCell = GetDataGridViewComboBoxCell(oDataTable, .ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Combo_TaraFaktorart_AnzahlOderGewicht), .DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Combo_TaraFaktorart_AnzahlOderGewicht), DataIndex_1.ToString)
                     oRow.Cells("Eingabe_2") = oCBCell
                     oRow.Cells("Eingabe_2").Value = DataIndex_1.ToString
 
-                    Dim Wert As String = clsGlobalFunctions.NZ(oRow.Cells("Data_3").Value, "")
+                    Dim Wert As String = BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("Data_3").Value, "")
                     Dim oTBCell As New DataGridViewTextBoxCell
                     oRow.Cells("Eingabe_3") = oTBCell
                     If Not Wert.Trim = "" Then oRow.Cells("Eingabe_3").Value = Val(Wert)
 
-                    Wert = clsGlobalFunctions.NZ(oRow.Cells("Data_4").Value, "")
+                    Wert = BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("Data_4").Value, "")
                     oTBCell = New DataGridViewTextBoxCell
                     oRow.Cells("Eingabe_4") = oTBCell
                     If Not Wert.Trim = "" Then oRow.Cells("Eingabe_4").Value = Val(Wert)
 
-                    If clsGlobalFunctions.NZ(oRow.Cells("CanAdd").Value, 0) = 1 Then
+                    If BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("CanAdd").Value, 0) = 1 Then
                         oRow.Cells("CreateNewItem") = GetDataGridViewButtonCell(ID_Paramater, 0)
                         oRow.Cells("CreateNewItem").Value = "  +"
-                    ElseIf clsGlobalFunctions.NZ(oRow.Cells("CanDelete").Value, 0) = 1 Then
+                    ElseIf BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("CanDelete").Value, 0) = 1 Then
                         oRow.Cells("CreateNewItem") = GetDataGridViewButtonCell(0, Zeile)
                         oRow.Cells("CreateNewItem").Value = "  -"
                     End If
@@ -131,8 +131,8 @@ Partial Public Class Monitoring
 
             Case clsEnums.eMonitoringDataType.Boolean, clsEnums.eMonitoringDataType.BooleanTristate
 
-                If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(clsGlobalFunctions.NZ(oRow.Cells("ID_Referenz").Value, 0)) Then DataIndex_1 = clsGlobalFunctions.NZ(oRow.Cells("ID_Referenz").Value, 0)
-                Dim Wert As String = clsGlobalFunctions.NZ(oRow.Cells("Wert").Value, "")
+                If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("ID_Referenz").Value, 0)) Then DataIndex_1 = BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("ID_Referenz").Value, 0)
+                Dim Wert As String = BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("Wert").Value, "")
 
                 Dim strKommentar_1 As String
                 ' Only 1 and 2 map to a check state; any other reference leaves the box empty.
@@ -168,23 +168,23 @@ Partial Public Class Monitoring
 
                 ' The current text of Eingabe_1 is read before the cell is swapped, so the entered
                 ' date text survives the change to a text box.
-                Dim Wert As String = clsGlobalFunctions.NZ(oRow.Cells("Eingabe_1").Value, "")
+                Dim Wert As String = BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("Eingabe_1").Value, "")
                 Dim oTBCell As New DataGridViewTextBoxCell
                 oRow.Cells("Eingabe_1") = oTBCell
                 oRow.Cells("Eingabe_1").Value = Wert
 
             Case clsEnums.eMonitoringDataType.LongString
 
-                Dim Wert_Long As String = clsGlobalFunctions.NZ(oRow.Cells("Wert_Long").Value, "")
-                Dim Einheit As String = clsGlobalFunctions.NZ(oRow.Cells("Einheit").Value, "")
-                Dim Wert As String = clsGlobalFunctions.NZ(oRow.Cells("Wert").Value, "")
+                Dim Wert_Long As String = BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("Wert_Long").Value, "")
+                Dim Einheit As String = BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("Einheit").Value, "")
+                Dim Wert As String = BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("Wert").Value, "")
 
                 ' A non-numeric or zero Wert_Long is treated as empty and is filled from the
                 ' number in Wert. A zero result is shown as empty, and the unit is added only to a
                 ' non-empty number, e.g. Wert_Long "250" with Einheit "m" gives "250 m".
                 If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Wert_Long) Then Wert_Long = ""
                 If Wert_Long.Trim = "0" Then Wert_Long = ""
-                If Wert_Long.Trim = "" AndAlso Not Wert.Trim = "" Then Wert_Long = clsGlobalFunctions.NumberFromString(Wert)
+                If Wert_Long.Trim = "" AndAlso Not Wert.Trim = "" Then Wert_Long = BaseClasses.clsGlobalFunctions.NumberFromString(Wert)
                 If Wert_Long.Trim = "0" Then Wert_Long = ""
                 If Not Wert_Long.Trim = "" AndAlso Not Einheit.Trim = "" Then Wert_Long = Wert_Long & " " & Einheit
 
@@ -256,8 +256,8 @@ Partial Public Class Monitoring
         Else
             With InfoLabelBar
 
-                .Title = clsGlobalFunctions.NZ(oRow.Cells("Parameter").Value, "")
-                .InfoText = clsGlobalFunctions.NZ(oRow.Cells("Parameter_Info").Value, "")
+                .Title = BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("Parameter").Value, "")
+                .InfoText = BaseClasses.clsGlobalFunctions.NZ(oRow.Cells("Parameter_Info").Value, "")
 
             End With
         End If

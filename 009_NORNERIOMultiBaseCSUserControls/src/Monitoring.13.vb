@@ -63,9 +63,9 @@ Partial Public Class Monitoring
           .GUID_Sammlung = Monitoring_Fischotter_Allgemein.txtSammlung.Value
           .GUID_Herkunft = Monitoring_Fischotter_Allgemein.txtHerkunft.Value
           ' Non-numeric entries leave the existing IDs unchanged instead of clearing them.
-          If clsGlobalFunctions.IsNumber(Monitoring_Fischotter_Allgemein.txtQualitaet.Value) Then .ID_Qualitaet = Monitoring_Fischotter_Allgemein.txtQualitaet.Value
-          If clsGlobalFunctions.IsNumber(Monitoring_Fischotter_Allgemein.txtHerausgabe.Value) Then .ID_Herausgabegenauigkeit = Monitoring_Fischotter_Allgemein.txtHerausgabe.Value
-          If clsGlobalFunctions.IsNumber(Monitoring_Fischotter_Allgemein.txtVerwendung.Value) Then .ID_Verwendung = Monitoring_Fischotter_Allgemein.txtVerwendung.Value
+          If BaseClasses.clsGlobalFunctions.IsNumber(Monitoring_Fischotter_Allgemein.txtQualitaet.Value) Then .ID_Qualitaet = Monitoring_Fischotter_Allgemein.txtQualitaet.Value
+          If BaseClasses.clsGlobalFunctions.IsNumber(Monitoring_Fischotter_Allgemein.txtHerausgabe.Value) Then .ID_Herausgabegenauigkeit = Monitoring_Fischotter_Allgemein.txtHerausgabe.Value
+          If BaseClasses.clsGlobalFunctions.IsNumber(Monitoring_Fischotter_Allgemein.txtVerwendung.Value) Then .ID_Verwendung = Monitoring_Fischotter_Allgemein.txtVerwendung.Value
 
           ' The place link is set before the free location fields, because the next block depends
           ' on whether a place is linked.
@@ -79,7 +79,7 @@ Partial Public Class Monitoring
           ' a base place. Otherwise they stay as they are.
           If GUID_Empty(GUID_Ort) Or Flag_Basisort Then
             .Ortsbezeichnung = Monitoring_Fischotter_Allgemein.txtOrtsbezeichnung.Value
-            If clsGlobalFunctions.IsNumber(Monitoring_Fischotter_Allgemein.txtToleranz.Value) Then
+            If BaseClasses.clsGlobalFunctions.IsNumber(Monitoring_Fischotter_Allgemein.txtToleranz.Value) Then
               ' The point is replaced only when a coordinate differs, so an unmoved point does not
               ' register as a change. 4326 is the EPSG code for WGS84, matching the xWGS84/yWGS84
               ' values compared here.
@@ -152,11 +152,11 @@ Partial Public Class Monitoring
           .Quelle = Monitoring_Wolf_Allgemein.txtQuelle.Value
           .GUID_Sammlung = Monitoring_Wolf_Allgemein.txtSammlung.Value
           .GUID_Herkunft = Monitoring_Wolf_Allgemein.txtHerkunft.Value
-          If clsGlobalFunctions.IsNumber(Monitoring_Wolf_Allgemein.txtQualitaet.Value) Then .ID_Qualitaet = Monitoring_Wolf_Allgemein.txtQualitaet.Value
-          If clsGlobalFunctions.IsNumber(Monitoring_Wolf_Allgemein.txtHerausgabe.Value) Then .ID_Herausgabegenauigkeit = Monitoring_Wolf_Allgemein.txtHerausgabe.Value
-          If clsGlobalFunctions.IsNumber(Monitoring_Wolf_Allgemein.txtVerwendung.Value) Then .ID_Verwendung = Monitoring_Wolf_Allgemein.txtVerwendung.Value
-          If clsGlobalFunctions.IsNumber(Monitoring_Wolf_Allgemein.txtNachweissicherheit_Erstbewertung.Value) Then .Zusatz.ID_Nachweissicherheit_Erstbewertung = Monitoring_Wolf_Allgemein.txtNachweissicherheit_Erstbewertung.Value
-          If clsGlobalFunctions.IsNumber(Monitoring_Wolf_Allgemein.txtNachweissicherheit.Value) Then .ID_Nachweissicherheit = Monitoring_Wolf_Allgemein.txtNachweissicherheit.Value '20220928
+          If BaseClasses.clsGlobalFunctions.IsNumber(Monitoring_Wolf_Allgemein.txtQualitaet.Value) Then .ID_Qualitaet = Monitoring_Wolf_Allgemein.txtQualitaet.Value
+          If BaseClasses.clsGlobalFunctions.IsNumber(Monitoring_Wolf_Allgemein.txtHerausgabe.Value) Then .ID_Herausgabegenauigkeit = Monitoring_Wolf_Allgemein.txtHerausgabe.Value
+          If BaseClasses.clsGlobalFunctions.IsNumber(Monitoring_Wolf_Allgemein.txtVerwendung.Value) Then .ID_Verwendung = Monitoring_Wolf_Allgemein.txtVerwendung.Value
+          If BaseClasses.clsGlobalFunctions.IsNumber(Monitoring_Wolf_Allgemein.txtNachweissicherheit_Erstbewertung.Value) Then .Zusatz.ID_Nachweissicherheit_Erstbewertung = Monitoring_Wolf_Allgemein.txtNachweissicherheit_Erstbewertung.Value
+          If BaseClasses.clsGlobalFunctions.IsNumber(Monitoring_Wolf_Allgemein.txtNachweissicherheit.Value) Then .ID_Nachweissicherheit = Monitoring_Wolf_Allgemein.txtNachweissicherheit.Value '20220928
 
           If GUID_Empty(GUID_Ort) = False Then
             .Set_GUID_Ort(GUID_Ort, Flag_Basisort)
@@ -166,7 +166,7 @@ Partial Public Class Monitoring
 
           If GUID_Empty(GUID_Ort) Or Flag_Basisort Then
             .Ortsbezeichnung = Monitoring_Wolf_Allgemein.txtOrtsbezeichnung.Value
-            If clsGlobalFunctions.IsNumber(Monitoring_Wolf_Allgemein.txtToleranz.Value) Then
+            If BaseClasses.clsGlobalFunctions.IsNumber(Monitoring_Wolf_Allgemein.txtToleranz.Value) Then
               If .xWGS84 <> _Fundpunkt.X Or .yWGS84 <> _Fundpunkt.Y Then
                 .SetNewFundpunkt(_Fundpunkt.X, _Fundpunkt.Y, 4326, CInt(Monitoring_Wolf_Allgemein.txtToleranz.Value))
               End If
@@ -179,7 +179,7 @@ Partial Public Class Monitoring
           End If
 
           'Details
-          If clsGlobalFunctions.IsNumber(Monitoring_Wolf_Allgemein.txtTerritorium.Value) Then
+          If BaseClasses.clsGlobalFunctions.IsNumber(Monitoring_Wolf_Allgemein.txtTerritorium.Value) Then
             ' A territory of 0 or less adds no detail entry.
             If CInt(Monitoring_Wolf_Allgemein.txtTerritorium.Value) > 0 Then
               '20190328
@@ -257,7 +257,7 @@ Partial Public Class Monitoring
       'Beobachtung sowie Daten-Grid prüfen
       'Wenn CanStore false ist, Fehlermeldung ausgeben...
       If Not CanStore(tmpFehler) Then
-        ErrorMessage = clsGlobalFunctions.StringListToString(tmpFehler)
+        ErrorMessage = BaseClasses.clsGlobalFunctions.StringListToString(tmpFehler)
         Return False
       End If
 
@@ -274,7 +274,7 @@ Partial Public Class Monitoring
           _Beobachtung.HasChangesAutoData Then
         With _Beobachtung
           If .CanStore = False Then
-            ErrorMessage = clsGlobalFunctions.StringListToString(.LastCanStoreErrors)
+            ErrorMessage = BaseClasses.clsGlobalFunctions.StringListToString(.LastCanStoreErrors)
             Return False
           End If
 
@@ -286,7 +286,7 @@ Partial Public Class Monitoring
               ' genetics and counts are saved after this point, using _Beobachtung.GUID_Daten.
               _GUID_Daten = _Beobachtung.GUID_Daten
             Else
-              ErrorMessage = clsGlobalFunctions.StringListToString(.LastCanStoreErrors)
+              ErrorMessage = BaseClasses.clsGlobalFunctions.StringListToString(.LastCanStoreErrors)
               Return False
             End If
           End If

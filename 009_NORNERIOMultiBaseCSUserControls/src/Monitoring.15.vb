@@ -33,9 +33,9 @@ Partial Public Class Monitoring
         _ContextMenu_Allgemein.Items(cMenu_Allgemein_CreateHerkunft.ToString).Enabled = bolEnabled
         ' Save is offered only while no location is linked, and Edit and Clear only once one is.
         ' So either Save or Edit and Clear is available, never both.
-        _ContextMenu_Allgemein.Items(cMenu_Allgemein_ClearOrt.ToString).Enabled = Not clsGlobalFunctions.GUID_Empty(Me.GUID_Ort)
-        _ContextMenu_Allgemein.Items(cMenu_Allgemein_EditOrt.ToString).Enabled = Not clsGlobalFunctions.GUID_Empty(Me.GUID_Ort)
-        _ContextMenu_Allgemein.Items(cMenu_Allgemein_SaveOrt.ToString).Enabled = clsGlobalFunctions.GUID_Empty(Me.GUID_Ort)
+        _ContextMenu_Allgemein.Items(cMenu_Allgemein_ClearOrt.ToString).Enabled = Not BaseClasses.clsGlobalFunctions.GUID_Empty(Me.GUID_Ort)
+        _ContextMenu_Allgemein.Items(cMenu_Allgemein_EditOrt.ToString).Enabled = Not BaseClasses.clsGlobalFunctions.GUID_Empty(Me.GUID_Ort)
+        _ContextMenu_Allgemein.Items(cMenu_Allgemein_SaveOrt.ToString).Enabled = BaseClasses.clsGlobalFunctions.GUID_Empty(Me.GUID_Ort)
 
         ' This depends on the enum's order: every application type ranked above Dokumentation gets
         ' Copy. The separator follows the same rule so no stray divider is left.

@@ -32,7 +32,7 @@ Partial Public Class Monitoring
         Select Case _App.Database.DBMS
             ' Access gets IN and other DBMS get =. The subquery yields a single MIN value, so
             ' both forms return the same row.
-            Case Enums.eDBMS.Access
+            Case Enums.eDBMS.eAccess
                 Return NZ(_App.NetObjects.Access.ExecuteScalar(_App.Database.OLEDBConnection, "SELECT GUID_Daten FROM tblDaten WHERE ID_Daten IN (SELECT MIN(ID_Daten) FROM tblDaten WHERE " & where & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString
 
             Case Else
@@ -51,7 +51,7 @@ Partial Public Class Monitoring
         End If
 
         Select Case _App.Database.DBMS
-            Case Enums.eDBMS.Access
+            Case Enums.eDBMS.eAccess
                 Return NZ(_App.NetObjects.Access.ExecuteScalar(_App.Database.OLEDBConnection, "SELECT GUID_Daten FROM tblDaten WHERE ID_Daten IN (SELECT MAX(ID_Daten) FROM tblDaten WHERE " & where & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString
 
             Case Else
@@ -77,7 +77,7 @@ Partial Public Class Monitoring
         End If
 
         Select Case _App.Database.DBMS
-            Case Enums.eDBMS.Access
+            Case Enums.eDBMS.eAccess
                 ' The inner lookup of the current record's ID_Daten has no AddIn or site
                 ' filter. The current record may lie outside the filter and still serves as
                 ' the position to step from.
@@ -112,7 +112,7 @@ Partial Public Class Monitoring
         End If
 
         Select Case _App.Database.DBMS
-            Case Enums.eDBMS.Access
+            Case Enums.eDBMS.eAccess
                 rtn = NZ(_App.NetObjects.Access.ExecuteScalar(_App.Database.OLEDBConnection, "SELECT GUID_Daten FROM tblDaten WHERE ID_Daten IN (SELECT MAX(ID_Daten) FROM tblDaten WHERE ID_Daten < (SELECT ID_Daten FROM tblDaten WHERE GUID_Daten=" & FormatGUID(GUID_Daten, _App.Database.OLEDBConnection, ",", True) & ") AND " & where & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString
 
             Case Else

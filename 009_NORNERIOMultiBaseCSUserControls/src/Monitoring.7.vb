@@ -52,7 +52,7 @@ Partial Public Class Monitoring
                     ' Blank or non-numeric input falls back to "1" here, not to the "0" used by
                     ' the other numeric lists. For example, "" and "abc" both become "1".
                     If sValue.Trim = "" Then sValue = 1.ToString
-                    If Not IsNumber(sValue) Then sValue = 1.ToString
+                    If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(sValue) Then sValue = 1.ToString
 
                     ' This list is rebuilt only when no table exists. There is no IsUpdated or
                     ' InCache test and no Ticks are kept, so later dataset changes do not reach
@@ -286,7 +286,7 @@ Partial Public Class Monitoring
                     ' A blank or non-numeric value becomes "0". For example, "" and "x" both end
                     ' up selecting "0", and AddValue adds "0" when the list lacks it.
                     If sValue.Trim = "" Then sValue = "0"
-                    If Not IsNumber(sValue) Then sValue = "0"
+                    If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(sValue) Then sValue = "0"
 
                     ' The Qualität list is loaded from the Umgebung dataset, and its display and
                     ' value members come from Umgebung too. This list does not use Ticks. It is
@@ -318,7 +318,7 @@ Partial Public Class Monitoring
                 'Art der Herausgabe
                 If Control Is Monitoring_Fischotter_Allgemein.txtHerausgabe Then
                     If sValue.Trim = "" Then sValue = "0"
-                    If Not IsNumber(sValue) Then sValue = "0"
+                    If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(sValue) Then sValue = "0"
                     ' The same rule as Qualität applies: "0" for blank or non-numeric input, a
                     ' rebuild only when there is no table or InCache is false, and no Ticks.
                     If Monitoring_Fischotter_Allgemein.txtHerausgabe.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Herausgabe) Then
@@ -348,7 +348,7 @@ Partial Public Class Monitoring
                 'Verwendung
                 If Control Is Monitoring_Fischotter_Allgemein.txtVerwendung Then
                     If sValue.Trim = "" Then sValue = "0"
-                    If Not IsNumber(sValue) Then sValue = "0"
+                    If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(sValue) Then sValue = "0"
                     ' The same rule as Qualität, applied to the Verwendung dataset.
                     If Monitoring_Fischotter_Allgemein.txtVerwendung.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Verwendung) Then
                         sList.Clear()
@@ -376,7 +376,7 @@ Partial Public Class Monitoring
                 'Toleranz
                 If Control Is Monitoring_Fischotter_Allgemein.txtToleranz Then
                     If sValue.Trim = "" Then sValue = "0"
-                    If Not IsNumber(sValue) Then sValue = "0"
+                    If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(sValue) Then sValue = "0"
                     ' The same InCache rule, applied to the Toleranz dataset. This list is
                     ' additionally sorted by ID_Sort in ascending order when it is built.
                     If Monitoring_Fischotter_Allgemein.txtToleranz.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Toleranz) Then
@@ -585,7 +585,7 @@ Partial Public Class Monitoring
                 'Qualität
                 If Control Is Monitoring_Wolf_Allgemein.txtQualitaet Then
                     If sValue.Trim = "" Then sValue = "0"
-                    If Not IsNumber(sValue) Then sValue = "0"
+                    If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(sValue) Then sValue = "0"
                     ' Quality is built from the Umgebung dataset, with the InCache test and no
                     ' Ticks.
                     If Monitoring_Wolf_Allgemein.txtQualitaet.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Umgebung) Then
@@ -614,7 +614,7 @@ Partial Public Class Monitoring
                 'Art der Herausgabe
                 If Control Is Monitoring_Wolf_Allgemein.txtHerausgabe Then
                     If sValue.Trim = "" Then sValue = "0"
-                    If Not IsNumber(sValue) Then sValue = "0"
+                    If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(sValue) Then sValue = "0"
                     If Monitoring_Wolf_Allgemein.txtHerausgabe.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Herausgabe) Then
                         sList.Clear()
                         sList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Herausgabe))
@@ -642,7 +642,7 @@ Partial Public Class Monitoring
                 'Verwendung
                 If Control Is Monitoring_Wolf_Allgemein.txtVerwendung Then
                     If sValue.Trim = "" Then sValue = "0"
-                    If Not IsNumber(sValue) Then sValue = "0"
+                    If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(sValue) Then sValue = "0"
                     If Monitoring_Wolf_Allgemein.txtVerwendung.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Verwendung) Then
                         sList.Clear()
                         sList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Verwendung))
@@ -671,7 +671,7 @@ Partial Public Class Monitoring
                 'Nachweissicherheit
                 If Control Is Monitoring_Wolf_Allgemein.txtNachweissicherheit Then
                     If sValue.Trim = "" Then sValue = "0"
-                    If Not IsNumber(sValue) Then sValue = "0"
+                    If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(sValue) Then sValue = "0"
                     ' A blank or non-numeric value becomes "0", and the list is rebuilt only when
                     ' there is no table or InCache reports the dataset as absent.
                     If Monitoring_Wolf_Allgemein.txtNachweissicherheit.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Nachweissicherheit) Then
@@ -701,7 +701,7 @@ Partial Public Class Monitoring
                 'Nachweissicherheit_Erstbewertung
                 If Control Is Monitoring_Wolf_Allgemein.txtNachweissicherheit_Erstbewertung Then
                     If sValue.Trim = "" Then sValue = "0"
-                    If Not IsNumber(sValue) Then sValue = "0"
+                    If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(sValue) Then sValue = "0"
                     ' The first-assessment list uses the same Nachweissicherheit dataset, the same
                     ' InCache test and the same 0 argument as the list above, and is built the
                     ' same way into this control.
@@ -730,7 +730,7 @@ Partial Public Class Monitoring
                 'Toleranz
                 If Control Is Monitoring_Wolf_Allgemein.txtToleranz Then
                     If sValue.Trim = "" Then sValue = "0"
-                    If Not IsNumber(sValue) Then sValue = "0"
+                    If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(sValue) Then sValue = "0"
                     ' The same rule as the otter tolerance list, including the ID_Sort order set
                     ' only at build time.
                     If Monitoring_Wolf_Allgemein.txtToleranz.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Toleranz) Then
@@ -760,7 +760,7 @@ Partial Public Class Monitoring
                 'Territorium
                 If Control Is Monitoring_Wolf_Allgemein.txtTerritorium Then
                     If sValue.Trim = "" Then sValue = "0"
-                    If Not IsNumber(sValue) Then sValue = "0"
+                    If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(sValue) Then sValue = "0"
                     ' The territory list follows the InCache rule, with "0" as the default. Like
                     ' Toleranz, it is sorted by ID_Sort in ascending order only when the table is
                     ' built.

@@ -124,7 +124,7 @@ Partial Public Class Monitoring
             If Zeile = NZ(row("Zeile"), 0) Then
                 GUID = (NZ(row("GUID_MonitoringDaten"), "")).ToString
                 ' Rows without a GUID are not queued.
-                If Not clsGlobalFunctions.GUID_Empty(GUID) Then _GUID_MonitoringDaten_Deleted.Add(GUID)
+                If Not BaseClasses.clsGlobalFunctions.GUID_Empty(GUID) Then _GUID_MonitoringDaten_Deleted.Add(GUID)
 
                 ' Removing a row ends the enumeration of the DataRowCollection, so leaving the
                 ' loop at once keeps the next step from throwing. Only the first row with this
@@ -160,7 +160,7 @@ Partial Public Class Monitoring
         For Each row As DataRow In _DataTableExtented.Rows
             If Zeile = NZ(row("Zeile"), 0) Then
                 GUID = (NZ(row("GUID_MonitoringDaten"), "")).ToString
-                If Not clsGlobalFunctions.GUID_Empty(GUID) Then _GUID_MonitoringDaten_Deleted.Add(GUID)
+                If Not BaseClasses.clsGlobalFunctions.GUID_Empty(GUID) Then _GUID_MonitoringDaten_Deleted.Add(GUID)
 
                 _DataTableExtented.Rows.Remove(row)
                 Exit For

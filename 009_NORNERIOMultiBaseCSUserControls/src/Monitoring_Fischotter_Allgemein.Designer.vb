@@ -334,11 +334,11 @@ Partial Class Monitoring_Fischotter_Allgemein
         Me.txtShapeInfo.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtShapeInfo.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtShapeInfo.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtShapeInfo.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Langtext
+        Me.txtShapeInfo.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtShapeInfo.ButtonTabStop = False
         Me.txtShapeInfo.ButtonToolTip = ""
         Me.txtShapeInfo.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtShapeInfo.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckForExactListItems
+        Me.txtShapeInfo.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.tlpAllgemein.SetColumnSpan(Me.txtShapeInfo, 3)
         Me.txtShapeInfo.ContextMenuInt = Nothing
         Me.txtShapeInfo.DisplayMember = ""
@@ -384,7 +384,7 @@ Partial Class Monitoring_Fischotter_Allgemein
         Me.txtShapeInfo.TextColor = System.Drawing.Color.Black
         Me.txtShapeInfo.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtShapeInfo.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtShapeInfo.Type = NORNERIO.Standard.Controls.Eingabe.eType.TextFeld
+        Me.txtShapeInfo.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtShapeInfo.Value = ""
         Me.txtShapeInfo.ValueMember = ""
         '
@@ -403,11 +403,11 @@ Partial Class Monitoring_Fischotter_Allgemein
         Me.txtKoordinaten.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtKoordinaten.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtKoordinaten.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtKoordinaten.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Langtext
+        Me.txtKoordinaten.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtKoordinaten.ButtonTabStop = False
         Me.txtKoordinaten.ButtonToolTip = ""
         Me.txtKoordinaten.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtKoordinaten.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckForExactListItems
+        Me.txtKoordinaten.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtKoordinaten.ContextMenuInt = Nothing
         Me.txtKoordinaten.DisplayMember = ""
         Me.txtKoordinaten.DisplayText = ""
@@ -452,7 +452,7 @@ Partial Class Monitoring_Fischotter_Allgemein
         Me.txtKoordinaten.TextColor = System.Drawing.Color.Black
         Me.txtKoordinaten.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtKoordinaten.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtKoordinaten.Type = NORNERIO.Standard.Controls.Eingabe.eType.TextFeld
+        Me.txtKoordinaten.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtKoordinaten.Value = ""
         Me.txtKoordinaten.ValueMember = ""
         '
@@ -471,11 +471,11 @@ Partial Class Monitoring_Fischotter_Allgemein
         Me.txtOrtsbezeichnung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtOrtsbezeichnung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtOrtsbezeichnung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtOrtsbezeichnung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Langtext
+        Me.txtOrtsbezeichnung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtOrtsbezeichnung.ButtonTabStop = False
         Me.txtOrtsbezeichnung.ButtonToolTip = "Ort suchen ..."
         Me.txtOrtsbezeichnung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtOrtsbezeichnung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckForExactListItems
+        Me.txtOrtsbezeichnung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.tlpAllgemein.SetColumnSpan(Me.txtOrtsbezeichnung, 3)
         Me.txtOrtsbezeichnung.ContextMenuInt = Nothing
         Me.txtOrtsbezeichnung.DisplayMember = ""
@@ -520,7 +520,7 @@ Partial Class Monitoring_Fischotter_Allgemein
         Me.txtOrtsbezeichnung.TextColor = System.Drawing.Color.Black
         Me.txtOrtsbezeichnung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtOrtsbezeichnung.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtOrtsbezeichnung.Type = NORNERIO.Standard.Controls.Eingabe.eType.TextFeld
+        Me.txtOrtsbezeichnung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtOrtsbezeichnung.Value = ""
         Me.txtOrtsbezeichnung.ValueMember = ""
         '
@@ -539,11 +539,11 @@ Partial Class Monitoring_Fischotter_Allgemein
         Me.txtWeitereBeobachter.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtWeitereBeobachter.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtWeitereBeobachter.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtWeitereBeobachter.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Langtext
+        Me.txtWeitereBeobachter.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtWeitereBeobachter.ButtonTabStop = False
         Me.txtWeitereBeobachter.ButtonToolTip = ""
         Me.txtWeitereBeobachter.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtWeitereBeobachter.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckForExactListItems
+        Me.txtWeitereBeobachter.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.tlpAllgemein.SetColumnSpan(Me.txtWeitereBeobachter, 3)
         Me.txtWeitereBeobachter.ContextMenuInt = Nothing
         Me.txtWeitereBeobachter.DisplayMember = ""
@@ -588,7 +588,7 @@ Partial Class Monitoring_Fischotter_Allgemein
         Me.txtWeitereBeobachter.TextColor = System.Drawing.Color.Black
         Me.txtWeitereBeobachter.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtWeitereBeobachter.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtWeitereBeobachter.Type = NORNERIO.Standard.Controls.Eingabe.eType.TextFeld
+        Me.txtWeitereBeobachter.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtWeitereBeobachter.Value = ""
         Me.txtWeitereBeobachter.ValueMember = ""
         '
@@ -607,11 +607,11 @@ Partial Class Monitoring_Fischotter_Allgemein
         Me.txtMonat.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtMonat.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtMonat.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtMonat.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Langtext
+        Me.txtMonat.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtMonat.ButtonTabStop = False
         Me.txtMonat.ButtonToolTip = ""
         Me.txtMonat.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtMonat.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckForExactListItems
+        Me.txtMonat.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtMonat.ContextMenuInt = Nothing
         Me.txtMonat.DisplayMember = ""
         Me.txtMonat.DisplayText = ""
@@ -655,7 +655,7 @@ Partial Class Monitoring_Fischotter_Allgemein
         Me.txtMonat.TextColor = System.Drawing.Color.Black
         Me.txtMonat.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtMonat.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtMonat.Type = NORNERIO.Standard.Controls.Eingabe.eType.TextFeld
+        Me.txtMonat.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtMonat.Value = ""
         Me.txtMonat.ValueMember = ""
         '
@@ -1171,11 +1171,11 @@ Partial Class Monitoring_Fischotter_Allgemein
         Me.txtDatum.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtDatum.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtDatum.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtDatum.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Langtext
+        Me.txtDatum.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtDatum.ButtonTabStop = False
         Me.txtDatum.ButtonToolTip = "Datum auswählen ..."
         Me.txtDatum.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtDatum.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckForExactListItems
+        Me.txtDatum.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtDatum.ContextMenuInt = Nothing
         Me.txtDatum.DisplayMember = ""
         Me.txtDatum.DisplayText = ""

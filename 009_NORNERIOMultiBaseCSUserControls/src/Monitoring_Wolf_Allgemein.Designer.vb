@@ -155,12 +155,12 @@ Partial Class Monitoring_Wolf_Allgemein
     Me.txtAktenzeichen.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
     Me.txtAktenzeichen.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
     Me.txtAktenzeichen.BackGroundColor = System.Drawing.Color.Empty
-    Me.txtAktenzeichen.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+    Me.txtAktenzeichen.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
     Me.txtAktenzeichen.ButtonImageUser = Nothing
     Me.txtAktenzeichen.ButtonTabStop = False
     Me.txtAktenzeichen.ButtonToolTip = ""
     Me.txtAktenzeichen.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.txtAktenzeichen.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Database
+    Me.txtAktenzeichen.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
     Me.txtAktenzeichen.ContextMenuInt = Nothing
     Me.txtAktenzeichen.DisplayMember = ""
     Me.txtAktenzeichen.DisplayText = ""
@@ -209,7 +209,7 @@ Partial Class Monitoring_Wolf_Allgemein
     Me.txtAktenzeichen.TextColor = System.Drawing.Color.Black
     Me.txtAktenzeichen.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtAktenzeichen.TextReadOnlyColor = System.Drawing.Color.Black
-    Me.txtAktenzeichen.Type = NORNERIO.Standard.Controls.Eingabe.eType.Standard
+    Me.txtAktenzeichen.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
     Me.txtAktenzeichen.Value = ""
     Me.txtAktenzeichen.ValueMember = ""
     '
@@ -437,12 +437,12 @@ Partial Class Monitoring_Wolf_Allgemein
     Me.txtShapeInfo.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
     Me.txtShapeInfo.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
     Me.txtShapeInfo.BackGroundColor = System.Drawing.Color.Empty
-    Me.txtShapeInfo.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+    Me.txtShapeInfo.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
     Me.txtShapeInfo.ButtonImageUser = Nothing
     Me.txtShapeInfo.ButtonTabStop = False
     Me.txtShapeInfo.ButtonToolTip = ""
     Me.txtShapeInfo.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.txtShapeInfo.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Database
+    Me.txtShapeInfo.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
     Me.tlpAllgemein.SetColumnSpan(Me.txtShapeInfo, 3)
     Me.txtShapeInfo.ContextMenuInt = Nothing
     Me.txtShapeInfo.DisplayMember = ""
@@ -493,7 +493,7 @@ Partial Class Monitoring_Wolf_Allgemein
     Me.txtShapeInfo.TextColor = System.Drawing.Color.Black
     Me.txtShapeInfo.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtShapeInfo.TextReadOnlyColor = System.Drawing.Color.Black
-    Me.txtShapeInfo.Type = NORNERIO.Standard.Controls.Eingabe.eType.Standard
+    Me.txtShapeInfo.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
     Me.txtShapeInfo.Value = ""
     Me.txtShapeInfo.ValueMember = ""
     '
@@ -514,12 +514,12 @@ Partial Class Monitoring_Wolf_Allgemein
     Me.txtKoordinaten.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
     Me.txtKoordinaten.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
     Me.txtKoordinaten.BackGroundColor = System.Drawing.Color.Empty
-    Me.txtKoordinaten.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+    Me.txtKoordinaten.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
     Me.txtKoordinaten.ButtonImageUser = Nothing
     Me.txtKoordinaten.ButtonTabStop = False
     Me.txtKoordinaten.ButtonToolTip = ""
     Me.txtKoordinaten.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.txtKoordinaten.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Database
+    Me.txtKoordinaten.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
     Me.txtKoordinaten.ContextMenuInt = Nothing
     Me.txtKoordinaten.DisplayMember = ""
     Me.txtKoordinaten.DisplayText = ""
@@ -569,7 +569,7 @@ Partial Class Monitoring_Wolf_Allgemein
     Me.txtKoordinaten.TextColor = System.Drawing.Color.Black
     Me.txtKoordinaten.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtKoordinaten.TextReadOnlyColor = System.Drawing.Color.Black
-    Me.txtKoordinaten.Type = NORNERIO.Standard.Controls.Eingabe.eType.Standard
+    Me.txtKoordinaten.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
     Me.txtKoordinaten.Value = ""
     Me.txtKoordinaten.ValueMember = ""
     '
@@ -743,12 +743,12 @@ Partial Class Monitoring_Wolf_Allgemein
     Me.txtOrtsbezeichnung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
     Me.txtOrtsbezeichnung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
     Me.txtOrtsbezeichnung.BackGroundColor = System.Drawing.Color.Empty
-    Me.txtOrtsbezeichnung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+    Me.txtOrtsbezeichnung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
     Me.txtOrtsbezeichnung.ButtonImageUser = Nothing
     Me.txtOrtsbezeichnung.ButtonTabStop = False
     Me.txtOrtsbezeichnung.ButtonToolTip = "Ort suchen ..."
     Me.txtOrtsbezeichnung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.txtOrtsbezeichnung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Database
+    Me.txtOrtsbezeichnung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
     Me.tlpAllgemein.SetColumnSpan(Me.txtOrtsbezeichnung, 3)
     Me.txtOrtsbezeichnung.ContextMenuInt = Nothing
     Me.txtOrtsbezeichnung.DisplayMember = ""
@@ -798,7 +798,7 @@ Partial Class Monitoring_Wolf_Allgemein
     Me.txtOrtsbezeichnung.TextColor = System.Drawing.Color.Black
     Me.txtOrtsbezeichnung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtOrtsbezeichnung.TextReadOnlyColor = System.Drawing.Color.Gray
-    Me.txtOrtsbezeichnung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Standard
+    Me.txtOrtsbezeichnung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
     Me.txtOrtsbezeichnung.Value = ""
     Me.txtOrtsbezeichnung.ValueMember = ""
     '
@@ -819,12 +819,12 @@ Partial Class Monitoring_Wolf_Allgemein
     Me.txtWeitereBeobachter.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
     Me.txtWeitereBeobachter.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
     Me.txtWeitereBeobachter.BackGroundColor = System.Drawing.Color.Empty
-    Me.txtWeitereBeobachter.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+    Me.txtWeitereBeobachter.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
     Me.txtWeitereBeobachter.ButtonImageUser = Nothing
     Me.txtWeitereBeobachter.ButtonTabStop = False
     Me.txtWeitereBeobachter.ButtonToolTip = ""
     Me.txtWeitereBeobachter.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.txtWeitereBeobachter.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Database
+    Me.txtWeitereBeobachter.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
     Me.tlpAllgemein.SetColumnSpan(Me.txtWeitereBeobachter, 3)
     Me.txtWeitereBeobachter.ContextMenuInt = Nothing
     Me.txtWeitereBeobachter.DisplayMember = ""
@@ -874,7 +874,7 @@ Partial Class Monitoring_Wolf_Allgemein
     Me.txtWeitereBeobachter.TextColor = System.Drawing.Color.Black
     Me.txtWeitereBeobachter.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtWeitereBeobachter.TextReadOnlyColor = System.Drawing.Color.Black
-    Me.txtWeitereBeobachter.Type = NORNERIO.Standard.Controls.Eingabe.eType.Standard
+    Me.txtWeitereBeobachter.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
     Me.txtWeitereBeobachter.Value = ""
     Me.txtWeitereBeobachter.ValueMember = ""
     '
@@ -895,12 +895,12 @@ Partial Class Monitoring_Wolf_Allgemein
     Me.txtMonat.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
     Me.txtMonat.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
     Me.txtMonat.BackGroundColor = System.Drawing.Color.Empty
-    Me.txtMonat.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+    Me.txtMonat.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
     Me.txtMonat.ButtonImageUser = Nothing
     Me.txtMonat.ButtonTabStop = False
     Me.txtMonat.ButtonToolTip = ""
     Me.txtMonat.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.txtMonat.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Database
+    Me.txtMonat.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
     Me.txtMonat.ContextMenuInt = Nothing
     Me.txtMonat.DisplayMember = ""
     Me.txtMonat.DisplayText = ""
@@ -949,7 +949,7 @@ Partial Class Monitoring_Wolf_Allgemein
     Me.txtMonat.TextColor = System.Drawing.Color.Black
     Me.txtMonat.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtMonat.TextReadOnlyColor = System.Drawing.Color.Black
-    Me.txtMonat.Type = NORNERIO.Standard.Controls.Eingabe.eType.Standard
+    Me.txtMonat.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
     Me.txtMonat.Value = ""
     Me.txtMonat.ValueMember = ""
     '
@@ -1488,12 +1488,12 @@ Partial Class Monitoring_Wolf_Allgemein
     Me.txtDatum.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
     Me.txtDatum.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
     Me.txtDatum.BackGroundColor = System.Drawing.Color.Empty
-    Me.txtDatum.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+    Me.txtDatum.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
     Me.txtDatum.ButtonImageUser = Nothing
     Me.txtDatum.ButtonTabStop = False
     Me.txtDatum.ButtonToolTip = "Datum auswählen ..."
     Me.txtDatum.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.txtDatum.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Database
+    Me.txtDatum.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
     Me.txtDatum.ContextMenuInt = Nothing
     Me.txtDatum.DisplayMember = ""
     Me.txtDatum.DisplayText = ""
@@ -1541,7 +1541,7 @@ Partial Class Monitoring_Wolf_Allgemein
     Me.txtDatum.TextColor = System.Drawing.Color.Black
     Me.txtDatum.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtDatum.TextReadOnlyColor = System.Drawing.Color.Black
-    Me.txtDatum.Type = NORNERIO.Standard.Controls.Eingabe.eType.Date
+    Me.txtDatum.Type = NORNERIO.Standard.Controls.Eingabe.eType.Datum
     Me.txtDatum.Value = ""
     Me.txtDatum.ValueMember = ""
     '

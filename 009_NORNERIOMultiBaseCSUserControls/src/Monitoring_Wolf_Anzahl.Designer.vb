@@ -113,11 +113,11 @@ Partial Class Monitoring_Wolf_Anzahl
         Me.txtSubAdultMaennlich.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtSubAdultMaennlich.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtSubAdultMaennlich.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtSubAdultMaennlich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ELLIPSE
+        Me.txtSubAdultMaennlich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtSubAdultMaennlich.ButtonTabStop = False
         Me.txtSubAdultMaennlich.ButtonToolTip = "ID_Ort FFH-BfN erzeugen"
         Me.txtSubAdultMaennlich.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtSubAdultMaennlich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ComboClick
+        Me.txtSubAdultMaennlich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.tlpAnzahl.SetColumnSpan(Me.txtSubAdultMaennlich, 2)
         Me.txtSubAdultMaennlich.ContextMenuInt = Nothing
         Me.txtSubAdultMaennlich.DisplayMember = ""
@@ -158,7 +158,7 @@ Partial Class Monitoring_Wolf_Anzahl
         Me.txtSubAdultMaennlich.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtSubAdultMaennlich.TextColor = System.Drawing.Color.Black
         Me.txtSubAdultMaennlich.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtSubAdultMaennlich.Type = NORNERIO.Standard.Controls.Eingabe.eType.COMBO
+        Me.txtSubAdultMaennlich.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtSubAdultMaennlich.Value = ""
         Me.txtSubAdultMaennlich.ValueMember = ""
         '
@@ -170,11 +170,11 @@ Partial Class Monitoring_Wolf_Anzahl
         Me.txtSubAdultWeiblich.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtSubAdultWeiblich.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtSubAdultWeiblich.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtSubAdultWeiblich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ELLIPSE
+        Me.txtSubAdultWeiblich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtSubAdultWeiblich.ButtonTabStop = False
         Me.txtSubAdultWeiblich.ButtonToolTip = "ID_Ort FFH-BfN erzeugen"
         Me.txtSubAdultWeiblich.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtSubAdultWeiblich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ComboClick
+        Me.txtSubAdultWeiblich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.tlpAnzahl.SetColumnSpan(Me.txtSubAdultWeiblich, 2)
         Me.txtSubAdultWeiblich.ContextMenuInt = Nothing
         Me.txtSubAdultWeiblich.DisplayMember = ""
@@ -215,7 +215,7 @@ Partial Class Monitoring_Wolf_Anzahl
         Me.txtSubAdultWeiblich.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtSubAdultWeiblich.TextColor = System.Drawing.Color.Black
         Me.txtSubAdultWeiblich.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtSubAdultWeiblich.Type = NORNERIO.Standard.Controls.Eingabe.eType.COMBO
+        Me.txtSubAdultWeiblich.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtSubAdultWeiblich.Value = ""
         Me.txtSubAdultWeiblich.ValueMember = ""
         '
@@ -227,11 +227,11 @@ Partial Class Monitoring_Wolf_Anzahl
         Me.txtAdultMaennlich.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAdultMaennlich.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAdultMaennlich.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAdultMaennlich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ELLIPSE
+        Me.txtAdultMaennlich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAdultMaennlich.ButtonTabStop = False
         Me.txtAdultMaennlich.ButtonToolTip = "ID_Ort FFH-BfN erzeugen"
         Me.txtAdultMaennlich.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAdultMaennlich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ComboClick
+        Me.txtAdultMaennlich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.tlpAnzahl.SetColumnSpan(Me.txtAdultMaennlich, 2)
         Me.txtAdultMaennlich.ContextMenuInt = Nothing
         Me.txtAdultMaennlich.DisplayMember = ""
@@ -272,7 +272,7 @@ Partial Class Monitoring_Wolf_Anzahl
         Me.txtAdultMaennlich.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtAdultMaennlich.TextColor = System.Drawing.Color.Black
         Me.txtAdultMaennlich.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtAdultMaennlich.Type = NORNERIO.Standard.Controls.Eingabe.eType.COMBO
+        Me.txtAdultMaennlich.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAdultMaennlich.Value = ""
         Me.txtAdultMaennlich.ValueMember = ""
         '
@@ -284,11 +284,11 @@ Partial Class Monitoring_Wolf_Anzahl
         Me.txtAdultWeiblich.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAdultWeiblich.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAdultWeiblich.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAdultWeiblich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ELLIPSE
+        Me.txtAdultWeiblich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAdultWeiblich.ButtonTabStop = False
         Me.txtAdultWeiblich.ButtonToolTip = "ID_Ort FFH-BfN erzeugen"
         Me.txtAdultWeiblich.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAdultWeiblich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ComboClick
+        Me.txtAdultWeiblich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.tlpAnzahl.SetColumnSpan(Me.txtAdultWeiblich, 2)
         Me.txtAdultWeiblich.ContextMenuInt = Nothing
         Me.txtAdultWeiblich.DisplayMember = ""
@@ -329,7 +329,7 @@ Partial Class Monitoring_Wolf_Anzahl
         Me.txtAdultWeiblich.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtAdultWeiblich.TextColor = System.Drawing.Color.Black
         Me.txtAdultWeiblich.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtAdultWeiblich.Type = NORNERIO.Standard.Controls.Eingabe.eType.COMBO
+        Me.txtAdultWeiblich.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAdultWeiblich.Value = ""
         Me.txtAdultWeiblich.ValueMember = ""
         '
@@ -359,11 +359,11 @@ Partial Class Monitoring_Wolf_Anzahl
         Me.txtSubAdult.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtSubAdult.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtSubAdult.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtSubAdult.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ELLIPSE
+        Me.txtSubAdult.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtSubAdult.ButtonTabStop = False
         Me.txtSubAdult.ButtonToolTip = "ID_Ort FFH-BfN erzeugen"
         Me.txtSubAdult.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtSubAdult.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ComboClick
+        Me.txtSubAdult.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtSubAdult.ContextMenuInt = Nothing
         Me.txtSubAdult.DisplayMember = ""
         Me.txtSubAdult.DisplayText = ""
@@ -403,7 +403,7 @@ Partial Class Monitoring_Wolf_Anzahl
         Me.txtSubAdult.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtSubAdult.TextColor = System.Drawing.Color.Black
         Me.txtSubAdult.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtSubAdult.Type = NORNERIO.Standard.Controls.Eingabe.eType.COMBO
+        Me.txtSubAdult.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtSubAdult.Value = ""
         Me.txtSubAdult.ValueMember = ""
         '
@@ -413,11 +413,11 @@ Partial Class Monitoring_Wolf_Anzahl
         Me.txtBemerkung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBemerkung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBemerkung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ELLIPSE
+        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtBemerkung.ButtonTabStop = False
         Me.txtBemerkung.ButtonToolTip = "ID_Ort FFH-BfN erzeugen"
         Me.txtBemerkung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ComboClick
+        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.tlpAnzahl.SetColumnSpan(Me.txtBemerkung, 4)
         Me.txtBemerkung.ContextMenuInt = Nothing
         Me.txtBemerkung.DisplayMember = ""
@@ -459,7 +459,7 @@ Partial Class Monitoring_Wolf_Anzahl
         Me.txtBemerkung.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtBemerkung.TextColor = System.Drawing.Color.Black
         Me.txtBemerkung.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.COMBO
+        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBemerkung.Value = ""
         Me.txtBemerkung.ValueMember = ""
         '
@@ -480,11 +480,11 @@ Partial Class Monitoring_Wolf_Anzahl
         Me.txtJuvenil.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtJuvenil.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtJuvenil.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtJuvenil.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ELLIPSE
+        Me.txtJuvenil.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtJuvenil.ButtonTabStop = False
         Me.txtJuvenil.ButtonToolTip = "ID_Ort FFH-BfN erzeugen"
         Me.txtJuvenil.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtJuvenil.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ComboClick
+        Me.txtJuvenil.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtJuvenil.ContextMenuInt = Nothing
         Me.txtJuvenil.DisplayMember = ""
         Me.txtJuvenil.DisplayText = ""
@@ -524,7 +524,7 @@ Partial Class Monitoring_Wolf_Anzahl
         Me.txtJuvenil.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtJuvenil.TextColor = System.Drawing.Color.Black
         Me.txtJuvenil.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtJuvenil.Type = NORNERIO.Standard.Controls.Eingabe.eType.COMBO
+        Me.txtJuvenil.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtJuvenil.Value = ""
         Me.txtJuvenil.ValueMember = ""
         '
@@ -536,11 +536,11 @@ Partial Class Monitoring_Wolf_Anzahl
         Me.txtAdult.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAdult.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAdult.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAdult.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ELLIPSE
+        Me.txtAdult.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAdult.ButtonTabStop = False
         Me.txtAdult.ButtonToolTip = "ID_Ort FFH-BfN erzeugen"
         Me.txtAdult.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAdult.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ComboClick
+        Me.txtAdult.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtAdult.ContextMenuInt = Nothing
         Me.txtAdult.DisplayMember = ""
         Me.txtAdult.DisplayText = ""
@@ -580,7 +580,7 @@ Partial Class Monitoring_Wolf_Anzahl
         Me.txtAdult.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtAdult.TextColor = System.Drawing.Color.Black
         Me.txtAdult.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtAdult.Type = NORNERIO.Standard.Controls.Eingabe.eType.COMBO
+        Me.txtAdult.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAdult.Value = ""
         Me.txtAdult.ValueMember = ""
         '
@@ -601,11 +601,11 @@ Partial Class Monitoring_Wolf_Anzahl
         Me.txtAnzahlDetails.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahlDetails.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahlDetails.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahlDetails.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ELLIPSE
+        Me.txtAnzahlDetails.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahlDetails.ButtonTabStop = False
         Me.txtAnzahlDetails.ButtonToolTip = "ID_Ort FFH-BfN erzeugen"
         Me.txtAnzahlDetails.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahlDetails.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ComboClick
+        Me.txtAnzahlDetails.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.tlpAnzahl.SetColumnSpan(Me.txtAnzahlDetails, 4)
         Me.txtAnzahlDetails.ContextMenuInt = Nothing
         Me.txtAnzahlDetails.DisplayMember = ""
@@ -646,7 +646,7 @@ Partial Class Monitoring_Wolf_Anzahl
         Me.txtAnzahlDetails.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtAnzahlDetails.TextColor = System.Drawing.Color.Black
         Me.txtAnzahlDetails.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtAnzahlDetails.Type = NORNERIO.Standard.Controls.Eingabe.eType.COMBO
+        Me.txtAnzahlDetails.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahlDetails.Value = ""
         Me.txtAnzahlDetails.ValueMember = ""
         '
@@ -667,11 +667,11 @@ Partial Class Monitoring_Wolf_Anzahl
         Me.txtAlterUnbekannt.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAlterUnbekannt.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAlterUnbekannt.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAlterUnbekannt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ELLIPSE
+        Me.txtAlterUnbekannt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAlterUnbekannt.ButtonTabStop = False
         Me.txtAlterUnbekannt.ButtonToolTip = "ID_Ort FFH-BfN erzeugen"
         Me.txtAlterUnbekannt.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAlterUnbekannt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ComboClick
+        Me.txtAlterUnbekannt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtAlterUnbekannt.ContextMenuInt = Nothing
         Me.txtAlterUnbekannt.DisplayMember = ""
         Me.txtAlterUnbekannt.DisplayText = ""
@@ -711,7 +711,7 @@ Partial Class Monitoring_Wolf_Anzahl
         Me.txtAlterUnbekannt.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtAlterUnbekannt.TextColor = System.Drawing.Color.Black
         Me.txtAlterUnbekannt.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtAlterUnbekannt.Type = NORNERIO.Standard.Controls.Eingabe.eType.COMBO
+        Me.txtAlterUnbekannt.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAlterUnbekannt.Value = ""
         Me.txtAlterUnbekannt.ValueMember = ""
         '
@@ -775,11 +775,11 @@ Partial Class Monitoring_Wolf_Anzahl
         Me.txtAnzahl.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahl.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahl.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahl.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ELLIPSE
+        Me.txtAnzahl.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahl.ButtonTabStop = False
         Me.txtAnzahl.ButtonToolTip = "ID_Ort FFH-BfN erzeugen"
         Me.txtAnzahl.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ComboClick
+        Me.txtAnzahl.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.tlpAnzahl.SetColumnSpan(Me.txtAnzahl, 2)
         Me.txtAnzahl.ContextMenuInt = Nothing
         Me.txtAnzahl.DisplayMember = ""
@@ -820,7 +820,7 @@ Partial Class Monitoring_Wolf_Anzahl
         Me.txtAnzahl.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtAnzahl.TextColor = System.Drawing.Color.Black
         Me.txtAnzahl.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtAnzahl.Type = NORNERIO.Standard.Controls.Eingabe.eType.COMBO
+        Me.txtAnzahl.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahl.Value = ""
         Me.txtAnzahl.ValueMember = ""
         '
@@ -850,11 +850,11 @@ Partial Class Monitoring_Wolf_Anzahl
         Me.txtGeschlechtUnbekannt.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtGeschlechtUnbekannt.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtGeschlechtUnbekannt.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtGeschlechtUnbekannt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ELLIPSE
+        Me.txtGeschlechtUnbekannt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtGeschlechtUnbekannt.ButtonTabStop = False
         Me.txtGeschlechtUnbekannt.ButtonToolTip = "ID_Ort FFH-BfN erzeugen"
         Me.txtGeschlechtUnbekannt.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtGeschlechtUnbekannt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ComboClick
+        Me.txtGeschlechtUnbekannt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.tlpAnzahl.SetColumnSpan(Me.txtGeschlechtUnbekannt, 4)
         Me.txtGeschlechtUnbekannt.ContextMenuInt = Nothing
         Me.txtGeschlechtUnbekannt.DisplayMember = ""
@@ -895,7 +895,7 @@ Partial Class Monitoring_Wolf_Anzahl
         Me.txtGeschlechtUnbekannt.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtGeschlechtUnbekannt.TextColor = System.Drawing.Color.Black
         Me.txtGeschlechtUnbekannt.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtGeschlechtUnbekannt.Type = NORNERIO.Standard.Controls.Eingabe.eType.COMBO
+        Me.txtGeschlechtUnbekannt.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtGeschlechtUnbekannt.Value = ""
         Me.txtGeschlechtUnbekannt.ValueMember = ""
         '

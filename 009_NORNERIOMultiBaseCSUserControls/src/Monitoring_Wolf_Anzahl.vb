@@ -206,7 +206,7 @@ Public Class Monitoring_Wolf_Anzahl
         For Each Row As DataRow In _Table.Rows
             ' Each ID_Parameter code maps to one count field, and rows with other codes are
             ' ignored. A NULL Wert_Long shows as an empty field.
-            Select Case clsGlobalFunctions.NZ(Row("ID_Parameter"), 0)
+            Select Case BaseClasses.clsGlobalFunctions.NZ(Row("ID_Parameter"), 0)
                 Case 222 ' Anzahl_Adult
                     txtAdult.Value = clsGlobalFunctions.NZ(Row("Wert_Long"), "")
                 Case 224 ' Anzahl_Juvenil
@@ -334,7 +334,7 @@ Public Class Monitoring_Wolf_Anzahl
         ' On failure nothing is stored. The messages are joined with line breaks into
         ' ErrorMessage.
         If Not CanStore(Errors) Then
-            ErrorMessage = clsGlobalFunctions.StringListToString(Errors, "", "", True, "", vbCrLf)
+            ErrorMessage = BaseClasses.clsGlobalFunctions.StringListToString(Errors, "", "", True, "", vbCrLf)
             Return False
         End If
 
@@ -355,7 +355,7 @@ Public Class Monitoring_Wolf_Anzahl
             _Table = MonitoringDaten.DataTable
 
             For Each Row As DataRow In _Table.Rows
-                Select Case clsGlobalFunctions.NZ(Row("ID_Parameter"), 0)
+                Select Case BaseClasses.clsGlobalFunctions.NZ(Row("ID_Parameter"), 0)
                     Case 222 ' Anzahl_Adult
                         If IsNumber(txtAdult.Value) Then
                             ' Zero and non-numeric input are both stored as NULL, so a 0 reads

@@ -106,11 +106,11 @@ Partial Class Monitoring_Wolf_Genetik
         Me.txtBemerkung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBemerkung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBemerkung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtBemerkung.ButtonTabStop = False
         Me.txtBemerkung.ButtonToolTip = "ID_Ort FFH-BfN erzeugen"
         Me.txtBemerkung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.OnlyVisibleItems
+        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.tlpGenetik.SetColumnSpan(Me.txtBemerkung, 3)
         Me.txtBemerkung.ContextMenuInt = Nothing
         Me.txtBemerkung.DisplayMember = ""
@@ -150,7 +150,7 @@ Partial Class Monitoring_Wolf_Genetik
         Me.txtBemerkung.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtBemerkung.TextColor = System.Drawing.Color.Black
         Me.txtBemerkung.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.OpenCheckList
+        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBemerkung.Value = ""
         Me.txtBemerkung.ValueMember = ""
         '
@@ -171,11 +171,11 @@ Partial Class Monitoring_Wolf_Genetik
         Me.txtErgebnis.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtErgebnis.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtErgebnis.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtErgebnis.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtErgebnis.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtErgebnis.ButtonTabStop = False
         Me.txtErgebnis.ButtonToolTip = "ID_Ort FFH-BfN erzeugen"
         Me.txtErgebnis.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtErgebnis.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.OnlyVisibleItems
+        Me.txtErgebnis.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.tlpGenetik.SetColumnSpan(Me.txtErgebnis, 3)
         Me.txtErgebnis.ContextMenuInt = Nothing
         Me.txtErgebnis.DisplayMember = ""
@@ -214,7 +214,7 @@ Partial Class Monitoring_Wolf_Genetik
         Me.txtErgebnis.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtErgebnis.TextColor = System.Drawing.Color.Black
         Me.txtErgebnis.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtErgebnis.Type = NORNERIO.Standard.Controls.Eingabe.eType.OpenCheckList
+        Me.txtErgebnis.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtErgebnis.Value = ""
         Me.txtErgebnis.ValueMember = ""
         '
@@ -235,11 +235,11 @@ Partial Class Monitoring_Wolf_Genetik
         Me.txtMutter.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtMutter.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtMutter.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtMutter.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtMutter.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtMutter.ButtonTabStop = False
         Me.txtMutter.ButtonToolTip = "ID_Ort FFH-BfN erzeugen"
         Me.txtMutter.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtMutter.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.OnlyVisibleItems
+        Me.txtMutter.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtMutter.ContextMenuInt = Nothing
         Me.txtMutter.DisplayMember = ""
         Me.txtMutter.DisplayText = ""
@@ -277,7 +277,7 @@ Partial Class Monitoring_Wolf_Genetik
         Me.txtMutter.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtMutter.TextColor = System.Drawing.Color.Black
         Me.txtMutter.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtMutter.Type = NORNERIO.Standard.Controls.Eingabe.eType.OpenCheckList
+        Me.txtMutter.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtMutter.Value = ""
         Me.txtMutter.ValueMember = ""
         '
@@ -298,11 +298,11 @@ Partial Class Monitoring_Wolf_Genetik
         Me.txtVater.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtVater.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtVater.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtVater.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtVater.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtVater.ButtonTabStop = False
         Me.txtVater.ButtonToolTip = "ID_Ort FFH-BfN erzeugen"
         Me.txtVater.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtVater.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.OnlyVisibleItems
+        Me.txtVater.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtVater.ContextMenuInt = Nothing
         Me.txtVater.DisplayMember = ""
         Me.txtVater.DisplayText = ""
@@ -340,7 +340,7 @@ Partial Class Monitoring_Wolf_Genetik
         Me.txtVater.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtVater.TextColor = System.Drawing.Color.Black
         Me.txtVater.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtVater.Type = NORNERIO.Standard.Controls.Eingabe.eType.OpenCheckList
+        Me.txtVater.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtVater.Value = ""
         Me.txtVater.ValueMember = ""
         '
@@ -421,11 +421,11 @@ Partial Class Monitoring_Wolf_Genetik
         Me.txtIndividuum.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtIndividuum.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtIndividuum.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtIndividuum.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtIndividuum.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtIndividuum.ButtonTabStop = False
         Me.txtIndividuum.ButtonToolTip = "ID_Ort FFH-BfN erzeugen"
         Me.txtIndividuum.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtIndividuum.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.OnlyVisibleItems
+        Me.txtIndividuum.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtIndividuum.ContextMenuInt = Nothing
         Me.txtIndividuum.DisplayMember = ""
         Me.txtIndividuum.DisplayText = ""
@@ -463,7 +463,7 @@ Partial Class Monitoring_Wolf_Genetik
         Me.txtIndividuum.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtIndividuum.TextColor = System.Drawing.Color.Black
         Me.txtIndividuum.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtIndividuum.Type = NORNERIO.Standard.Controls.Eingabe.eType.OpenCheckList
+        Me.txtIndividuum.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtIndividuum.Value = ""
         Me.txtIndividuum.ValueMember = ""
         '
@@ -484,11 +484,11 @@ Partial Class Monitoring_Wolf_Genetik
         Me.txtKoerperstellen.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtKoerperstellen.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtKoerperstellen.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtKoerperstellen.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtKoerperstellen.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtKoerperstellen.ButtonTabStop = False
         Me.txtKoerperstellen.ButtonToolTip = "ID_Ort FFH-BfN erzeugen"
         Me.txtKoerperstellen.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtKoerperstellen.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.OnlyVisibleItems
+        Me.txtKoerperstellen.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtKoerperstellen.ContextMenuInt = Nothing
         Me.txtKoerperstellen.DisplayMember = ""
         Me.txtKoerperstellen.DisplayText = ""
@@ -526,7 +526,7 @@ Partial Class Monitoring_Wolf_Genetik
         Me.txtKoerperstellen.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtKoerperstellen.TextColor = System.Drawing.Color.Black
         Me.txtKoerperstellen.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtKoerperstellen.Type = NORNERIO.Standard.Controls.Eingabe.eType.OpenCheckList
+        Me.txtKoerperstellen.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtKoerperstellen.Value = ""
         Me.txtKoerperstellen.ValueMember = ""
         '
@@ -547,11 +547,11 @@ Partial Class Monitoring_Wolf_Genetik
         Me.txtAnzahlProben.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahlProben.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahlProben.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahlProben.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtAnzahlProben.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahlProben.ButtonTabStop = False
         Me.txtAnzahlProben.ButtonToolTip = "ID_Ort FFH-BfN erzeugen"
         Me.txtAnzahlProben.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahlProben.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.OnlyVisibleItems
+        Me.txtAnzahlProben.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtAnzahlProben.ContextMenuInt = Nothing
         Me.txtAnzahlProben.DisplayMember = ""
         Me.txtAnzahlProben.DisplayText = ""
@@ -589,7 +589,7 @@ Partial Class Monitoring_Wolf_Genetik
         Me.txtAnzahlProben.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtAnzahlProben.TextColor = System.Drawing.Color.Black
         Me.txtAnzahlProben.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtAnzahlProben.Type = NORNERIO.Standard.Controls.Eingabe.eType.OpenCheckList
+        Me.txtAnzahlProben.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahlProben.Value = ""
         Me.txtAnzahlProben.ValueMember = ""
         '
@@ -610,11 +610,11 @@ Partial Class Monitoring_Wolf_Genetik
         Me.txtProtokollNr.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtProtokollNr.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtProtokollNr.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtProtokollNr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtProtokollNr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtProtokollNr.ButtonTabStop = False
         Me.txtProtokollNr.ButtonToolTip = "ID_Ort FFH-BfN erzeugen"
         Me.txtProtokollNr.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtProtokollNr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.OnlyVisibleItems
+        Me.txtProtokollNr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtProtokollNr.ContextMenuInt = Nothing
         Me.txtProtokollNr.DisplayMember = ""
         Me.txtProtokollNr.DisplayText = ""
@@ -652,7 +652,7 @@ Partial Class Monitoring_Wolf_Genetik
         Me.txtProtokollNr.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtProtokollNr.TextColor = System.Drawing.Color.Black
         Me.txtProtokollNr.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtProtokollNr.Type = NORNERIO.Standard.Controls.Eingabe.eType.OpenCheckList
+        Me.txtProtokollNr.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtProtokollNr.Value = ""
         Me.txtProtokollNr.ValueMember = ""
         '
@@ -664,11 +664,11 @@ Partial Class Monitoring_Wolf_Genetik
         Me.txtGenetikID.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtGenetikID.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtGenetikID.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtGenetikID.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtGenetikID.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtGenetikID.ButtonTabStop = False
         Me.txtGenetikID.ButtonToolTip = "ID_Ort FFH-BfN erzeugen"
         Me.txtGenetikID.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtGenetikID.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.OnlyVisibleItems
+        Me.txtGenetikID.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtGenetikID.ContextMenuInt = Nothing
         Me.txtGenetikID.DisplayMember = ""
         Me.txtGenetikID.DisplayText = ""
@@ -706,7 +706,7 @@ Partial Class Monitoring_Wolf_Genetik
         Me.txtGenetikID.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtGenetikID.TextColor = System.Drawing.Color.Black
         Me.txtGenetikID.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtGenetikID.Type = NORNERIO.Standard.Controls.Eingabe.eType.OpenCheckList
+        Me.txtGenetikID.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtGenetikID.Value = ""
         Me.txtGenetikID.ValueMember = ""
         '

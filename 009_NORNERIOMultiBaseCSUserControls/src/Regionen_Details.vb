@@ -29,7 +29,7 @@ Public Class Regionen_Details
                 _Region = New clsRegion(_App, _GUID_Region)
             Else
                 ' The existing object is kept and given the new GUID rather than being replaced.
-                If Not clsGlobalFunctions.GUID_Equal(_Region.GUID_Region, _GUID_Region) Then
+                If Not BaseClasses.clsGlobalFunctions.GUID_Equal(_Region.GUID_Region, _GUID_Region) Then
                     ' GUID nicht identisch, Region neu laden
                     _Region.GUID_Region = _GUID_Region.Trim
                 End If
@@ -41,7 +41,7 @@ Public Class Regionen_Details
 
             ' An object whose GUID equals the current one is not adopted. Otherwise the
             ' application is taken from the region itself.
-            If Not clsGlobalFunctions.GUID_Equal(value.GUID_Region, Me.GUID_Region) Then
+            If Not BaseClasses.clsGlobalFunctions.GUID_Equal(value.GUID_Region, Me.GUID_Region) Then
                 _Region = value
                 _App = _Region.Application
                 _GUID_Region = _Region.GUID_Region
@@ -102,7 +102,7 @@ Public Class Regionen_Details
 
                 'GUID @ Grid
                 If Not _App.System.UseTimer Or Me.DisableTimer Then
-                    If Not clsGlobalFunctions.GUID_Equal(value, _GUID_Region) Then
+                    If Not BaseClasses.clsGlobalFunctions.GUID_Equal(value, _GUID_Region) Then
                         _GUID_Region = value
                         ' In DB suchen und laden
                         Me.RefreshGrid(True, False)
@@ -111,12 +111,12 @@ Public Class Regionen_Details
                     ' Debounce: each new GUID within 500 ms restarts the wait, so only the last
                     ' value is loaded. The check is against the GUID on display, not the one that
                     ' is pending.
-                    If Not clsGlobalFunctions.GUID_Equal(value, _GUID_Region) Then
+                    If Not BaseClasses.clsGlobalFunctions.GUID_Equal(value, _GUID_Region) Then
                         If _LoadingInProgress = False Then
                             ' Cleared so that the tick uses the GUID in Tag and not an older
                             ' queued one.
                             _GUID_Region_To_Load = ""
-                            _Timer_Load_GUID_Region.Tag = clsGlobalFunctions.FormatGUID_Std(value)
+                            _Timer_Load_GUID_Region.Tag = BaseClasses.clsGlobalFunctions.FormatGUID_Std(value)
                             _Timer_Load_GUID_Region.Enabled = False
                             _Timer_Load_GUID_Region.Stop()
                             _Timer_Load_GUID_Region.Interval = 500
@@ -125,7 +125,7 @@ Public Class Regionen_Details
                         Else
                             ' Only one GUID is queued during a load. A later value overwrites an
                             ' earlier one.
-                            _GUID_Region_To_Load = clsGlobalFunctions.FormatGUID_Std(value)
+                            _GUID_Region_To_Load = BaseClasses.clsGlobalFunctions.FormatGUID_Std(value)
                         End If
                     End If
                 End If ' If Not _App.System.UseTimer Then
@@ -261,7 +261,7 @@ Public Class Regionen_Details
         If oRegion.Datum_Start.HasValue Then Me.PropertyGridEx.Items.Add("gültig ab", oRegion.Datum_Start.Value.ToString("dd.MM.yyyy"), True, "A: Regionsinformationen", "", True)
         Me.PropertyGridEx.Items.Add("sichtbar", IIf(oRegion.Flag_Visible, "Ja", "Nein"), True, "A: Regionsinformationen", "", True)
         ' The centre row is only added when a centre GUID is set.
-        If Not clsGlobalFunctions.GUID_Empty(oRegion.GUID_Zentrale) Then
+        If Not BaseClasses.clsGlobalFunctions.GUID_Empty(oRegion.GUID_Zentrale) Then
             Me.PropertyGridEx.Items.Add("Zentrale", _App.NetObjects.BirdBaseZentralen.ZentraleByGUID(oRegion.GUID_Zentrale).Zentrale, True, "A: Regionsinformationen", "", True)
         End If
 
@@ -406,7 +406,7 @@ Public Class Regionen_Details
             sTemp = _Timer_Load_GUID_Region.Tag
         End If
 
-        If Not clsGlobalFunctions.GUID_Equal(sTemp, _GUID_Region) Then
+        If Not BaseClasses.clsGlobalFunctions.GUID_Equal(sTemp, _GUID_Region) Then
             ' Andere Region
             _GUID_Region = sTemp
             Me.RefreshGrid(True, False)

@@ -182,11 +182,11 @@ Partial Public Class Regionen_Tree
     'Update
     Public Sub UpdateList()
         'Wird nur aufgelistet, wenn der Node schon geladen wurde
-        If (trvGebiete.Nodes.Find(clsGlobalFunctions.FormatGUID_Std(_ListView_LoadedGUID), True).Length > 0) Then
+        If (trvGebiete.Nodes.Find(BaseClasses.clsGlobalFunctions.FormatGUID_Std(_ListView_LoadedGUID), True).Length > 0) Then
             ' The grid is reloaded only when the GUID of the shown list is a node key in the tree.
             ' For any other GUID, including "", the list stays as it is. The reload uses the GUID
             ' held in the node's Tag.
-            Dim Nd = trvGebiete.Nodes.Find(clsGlobalFunctions.FormatGUID_Std(_ListView_LoadedGUID), True)(0)
+            Dim Nd = trvGebiete.Nodes.Find(BaseClasses.clsGlobalFunctions.FormatGUID_Std(_ListView_LoadedGUID), True)(0)
             Dim TagB = CType(Nd.Tag, Tag_Regionsdaten)
             ListView_Load(TagB.GUID_Region, True)
         End If
@@ -198,7 +198,7 @@ Partial Public Class Regionen_Tree
         ' found nowhere changes nothing.
         If (GUID_Region.Trim = "") Then Exit Sub
 
-        Select Case SearchItem(clsGlobalFunctions.FormatGUID_Std(GUID_Region))
+        Select Case SearchItem(BaseClasses.clsGlobalFunctions.FormatGUID_Std(GUID_Region))
             Case eSearchStatus.TreeView
                 TreeView_UpdateNodeChilds(trvGebiete.Nodes.Find(clsGlobalFunctions.FormatGUID_Std(GUID_Region), True)(0))
                 TreeView_UpdateListItem(clsGlobalFunctions.FormatGUID_Std(GUID_Region), Nothing)
@@ -225,7 +225,7 @@ Partial Public Class Regionen_Tree
         ' called on it.
         If (GUID_Region.Trim = "") Then Return False
 
-        Select Case SearchItem(clsGlobalFunctions.FormatGUID_Std(GUID_Region))
+        Select Case SearchItem(BaseClasses.clsGlobalFunctions.FormatGUID_Std(GUID_Region))
             Case eSearchStatus.TreeView
                 ' Only the first node whose key matches is removed, and its child nodes go with
                 ' it.
@@ -277,7 +277,7 @@ Partial Public Class Regionen_Tree
         If (GUID_Region.Trim = "") Then Return eSearchStatus.NichtVorhanden
         ' The tree is searched by node key across all levels. The grid is searched by the
         ' GUID_Region column through GetRecordByGUID.
-        If (trvGebiete.Nodes.Find(clsGlobalFunctions.FormatGUID_Std(GUID_Region), True).Length > 0) Then TreeViewFound = True
+        If (trvGebiete.Nodes.Find(BaseClasses.clsGlobalFunctions.FormatGUID_Std(GUID_Region), True).Length > 0) Then TreeViewFound = True
         If (GetRecordByGUID(GUID_Region) Is Nothing = False) Then ListViewFound = True
 
         If (TreeViewFound And ListViewFound) Then
@@ -295,7 +295,7 @@ Partial Public Class Regionen_Tree
         ' Only the first matching node is expanded. Its parents are left as they are; see
         ' ExpandAllParentItems.
         If (GUID_Region.Trim = "") Then Exit Sub
-        Select Case SearchItem(clsGlobalFunctions.FormatGUID_Std(GUID_Region))
+        Select Case SearchItem(BaseClasses.clsGlobalFunctions.FormatGUID_Std(GUID_Region))
             Case eSearchStatus.TreeView, eSearchStatus.TreeViewANDListView
                 If (trvGebiete.Nodes.Find(clsGlobalFunctions.FormatGUID_Std(GUID_Region), True)(0).IsExpanded = False) Then trvGebiete.Nodes.Find(clsGlobalFunctions.FormatGUID_Std(GUID_Region), True)(0).Expand()
         End Select
@@ -306,7 +306,7 @@ Partial Public Class Regionen_Tree
     ''' </summary>
     Public Sub ExpandAllParentItems(ByVal GUID_Region As String)
         If (GUID_Region.Trim = "") Then Exit Sub
-        Select Case SearchItem(clsGlobalFunctions.FormatGUID_Std(GUID_Region))
+        Select Case SearchItem(BaseClasses.clsGlobalFunctions.FormatGUID_Std(GUID_Region))
             Case eSearchStatus.TreeView, eSearchStatus.TreeViewANDListView
                 Dim Parent = trvGebiete.Nodes.Find(clsGlobalFunctions.FormatGUID_Std(GUID_Region), True)(0).Parent
                 While (Parent Is Nothing = False)

@@ -26,7 +26,7 @@ Partial Public Class Regionen_Tree
         Dim mi = TryCast(sender, ToolStripMenuItem)
 
         If mi IsNot Nothing Then
-            If IsNumber(mi.Tag) Then
+            If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(mi.Tag) Then
                 ID = CInt(mi.Tag)
             End If
         End If

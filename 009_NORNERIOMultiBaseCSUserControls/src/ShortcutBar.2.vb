@@ -73,7 +73,7 @@ Partial Public Class ShortcutBar
     Public Property SelectedPage() As eModule
         Get
             If Not Navigator.SelectedItemKey Is Nothing Then
-                If clsGlobalFunctions.IsNumber(Navigator.SelectedItemKey) Then
+                If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Navigator.SelectedItemKey) Then
                     Return CType(CInt(Navigator.SelectedItemKey), eModule)
                 Else
                     Return eModule.KeinModul

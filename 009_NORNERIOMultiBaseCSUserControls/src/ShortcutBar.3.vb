@@ -69,25 +69,25 @@ Partial Public Class ShortcutBar
                 ' Browser_Updates link.
                 Select Case _App.Version.AppEdition
 
-                    Case eAppEdition.NaturDistrikt
+                    Case eAppEdition.BirdBase
                         ' RowCount is only a starting value. With the TableLayoutPanel's default
                         ' GrowStyle of AddRows, adding more controls than rows adds rows, and
                         ' unused rows stay empty.
                         tlpPage.RowCount = 11
 
-                        Control_Create_KryptonLinkLabel(tlpPage, "cmd_Page_Browser_" & CInt(eMenuConstants.Browser_Welcome).ToString, "Herzlich willkommen", eMenuConstants.Browser_Welcome)
-                        Control_Create_KryptonLinkLabel(tlpPage, "cmd_Page_Browser_" & CInt(eMenuConstants.Browser_BuildInfo).ToString, "MultiBaseCS", eMenuConstants.Browser_BuildInfo)
-                        Control_Create_KryptonLinkLabel(tlpPage, "cmd_Page_Browser_" & CInt(eMenuConstants.Browser_Artensteckbrief).ToString, "Artensteckbrief", eMenuConstants.Browser_Artensteckbrief)
-                        Control_Create_KryptonLinkLabel(tlpPage, "cmd_Page_Browser_" & CInt(eMenuConstants.Browser_Help).ToString, "Online-Hilfe", eMenuConstants.Browser_Help)
-                        Control_Create_KryptonLinkLabel(tlpPage, "cmd_Page_Browser_" & CInt(eMenuConstants.Browser_Updates).ToString, "Beringungszentrale Hiddensee", eMenuConstants.Browser_Updates)
+                        Control_Create_KryptonLinkLabel(tlpPage, "cmd_Page_Browser_" & CInt(eMenuConstants.cMenu_Page_Browser_HerzlichWillkommen).ToString, "Herzlich willkommen", eMenuConstants.cMenu_Page_Browser_HerzlichWillkommen)
+                        Control_Create_KryptonLinkLabel(tlpPage, "cmd_Page_Browser_" & CInt(eMenuConstants.cMenu_Page_Browser_MultiBaseCS).ToString, "MultiBaseCS", eMenuConstants.cMenu_Page_Browser_MultiBaseCS)
+                        Control_Create_KryptonLinkLabel(tlpPage, "cmd_Page_Browser_" & CInt(eMenuConstants.cMenu_Page_Browser_Artensteckbrief).ToString, "Artensteckbrief", eMenuConstants.cMenu_Page_Browser_Artensteckbrief)
+                        Control_Create_KryptonLinkLabel(tlpPage, "cmd_Page_Browser_" & CInt(eMenuConstants.cMenu_Page_Browser_OnlineHilfe).ToString, "Online-Hilfe", eMenuConstants.cMenu_Page_Browser_OnlineHilfe)
+                        Control_Create_KryptonLinkLabel(tlpPage, "cmd_Page_Browser_" & CInt(eMenuConstants.cMenu_Page_Browser_BeringungszentraleHiddensee).ToString, "Beringungszentrale Hiddensee", eMenuConstants.cMenu_Page_Browser_BeringungszentraleHiddensee)
 
                     Case Else
                         tlpPage.RowCount = 11
 
-                        Control_Create_KryptonLinkLabel(tlpPage, "cmd_Page_Browser_" & CInt(eMenuConstants.Browser_Welcome).ToString, "Herzlich willkommen", eMenuConstants.Browser_Welcome)
-                        Control_Create_KryptonLinkLabel(tlpPage, "cmd_Page_Browser_" & CInt(eMenuConstants.Browser_BuildInfo).ToString, "MultiBaseCS", eMenuConstants.Browser_BuildInfo)
-                        Control_Create_KryptonLinkLabel(tlpPage, "cmd_Page_Browser_" & CInt(eMenuConstants.Browser_Artensteckbrief).ToString, "Artensteckbrief", eMenuConstants.Browser_Artensteckbrief)
-                        Control_Create_KryptonLinkLabel(tlpPage, "cmd_Page_Browser_" & CInt(eMenuConstants.Browser_Help).ToString, "Online-Hilfe", eMenuConstants.Browser_Help)
+                        Control_Create_KryptonLinkLabel(tlpPage, "cmd_Page_Browser_" & CInt(eMenuConstants.cMenu_Page_Browser_HerzlichWillkommen).ToString, "Herzlich willkommen", eMenuConstants.cMenu_Page_Browser_HerzlichWillkommen)
+                        Control_Create_KryptonLinkLabel(tlpPage, "cmd_Page_Browser_" & CInt(eMenuConstants.cMenu_Page_Browser_MultiBaseCS).ToString, "MultiBaseCS", eMenuConstants.cMenu_Page_Browser_MultiBaseCS)
+                        Control_Create_KryptonLinkLabel(tlpPage, "cmd_Page_Browser_" & CInt(eMenuConstants.cMenu_Page_Browser_Artensteckbrief).ToString, "Artensteckbrief", eMenuConstants.cMenu_Page_Browser_Artensteckbrief)
+                        Control_Create_KryptonLinkLabel(tlpPage, "cmd_Page_Browser_" & CInt(eMenuConstants.cMenu_Page_Browser_OnlineHilfe).ToString, "Online-Hilfe", eMenuConstants.cMenu_Page_Browser_OnlineHilfe)
 
                 End Select
 
@@ -97,7 +97,7 @@ Partial Public Class ShortcutBar
                 ' NaturDistrikt presets one row more than the other editions.
                 Select Case _App.Version.AppEdition
 
-                    Case eAppEdition.NaturDistrikt
+                    Case eAppEdition.BirdBase
                         tlpPage.RowCount = 9
                     Case Else
                         tlpPage.RowCount = 8
@@ -109,80 +109,80 @@ Partial Public Class ShortcutBar
                 ' edition gets an "Arten" drop button tied to Stammdaten_Arten, whose menu lists
                 ' all species categories. The two are registered under different keys, so a lookup
                 ' by one key finds nothing in the other edition.
-                If _App.Version.AppEdition = eAppEdition.NaturDistrikt Then
+                If _App.Version.AppEdition = eAppEdition.BirdBase Then
 
-                    oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_Stammdaten_" & CInt(eMenuConstants.Stammdaten_Voegel).ToString, "Arten", Nothing, eMenuConstants.Stammdaten_Voegel)
+                    oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_Stammdaten_" & CInt(eMenuConstants.cMenu_Stammdaten_Arten_Voegel).ToString, "Arten", Nothing, eMenuConstants.cMenu_Stammdaten_Arten_Voegel)
                     oButton.TabStop = False
 
                     ' Registered by enum member name, since ToString gives the name rather than
                     ' the number, so other members of the class can reach the button through its
                     ' menu constant.
-                    _KryptonButtons.Add(eMenuConstants.Stammdaten_Voegel.ToString, oButton)
+                    _KryptonButtons.Add(eMenuConstants.cMenu_Stammdaten_Arten_Voegel.ToString, oButton)
                 Else
-                    oButtonDropdown = Control_Create_KryptonDropButton(tlpPage, "cmd_Page_Stammdaten_" & CInt(eMenuConstants.Stammdaten_Arten).ToString, "Arten", Nothing, eMenuConstants.Stammdaten_Arten, False)
+                    oButtonDropdown = Control_Create_KryptonDropButton(tlpPage, "cmd_Page_Stammdaten_" & CInt(eMenuConstants.cMenu_Stammdaten_Arten).ToString, "Arten", Nothing, eMenuConstants.cMenu_Stammdaten_Arten, False)
                     oButtonDropdown.TabStop = False
 
                     oMenuStrip = New ContextMenuStrip
 
                     oMenuStrip.Name = "Mnu_Artenkategorien"
                     '3201
-                    oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Amphibien.ToString, "Amphibien/Reptilien", eMenuConstants.Stammdaten_Amphibien, Nothing, "Amphibien/Reptilien", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                    oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Fische.ToString, "Fische", eMenuConstants.Stammdaten_Fische, Nothing, "Fische", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                    oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Saeugetiere.ToString, "Säugetiere", eMenuConstants.Stammdaten_Saeugetiere, Nothing, "Säugetiere", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                    oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Voegel.ToString, "Vögel", eMenuConstants.Stammdaten_Voegel, Nothing, "Vögel", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                    oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Wirbellose.ToString, "Wirbellose", eMenuConstants.Stammdaten_Wirbellose, Nothing, "Wirbellose", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                    oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Pflanzen.ToString, "Pflanzen", eMenuConstants.Stammdaten_Pflanzen, Nothing, "Pflanzen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                    oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Pilze.ToString, "Pilze", eMenuConstants.Stammdaten_Pilze, Nothing, "Pilze", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                    oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Arten_Amphibien.ToString, "Amphibien/Reptilien", eMenuConstants.cMenu_Stammdaten_Arten_Amphibien, Nothing, "Amphibien/Reptilien", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                    oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Arten_Fische.ToString, "Fische", eMenuConstants.cMenu_Stammdaten_Arten_Fische, Nothing, "Fische", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                    oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Arten_Saeugetiere.ToString, "Säugetiere", eMenuConstants.cMenu_Stammdaten_Arten_Saeugetiere, Nothing, "Säugetiere", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                    oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Arten_Voegel.ToString, "Vögel", eMenuConstants.cMenu_Stammdaten_Arten_Voegel, Nothing, "Vögel", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                    oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Arten_Wirbellose.ToString, "Wirbellose", eMenuConstants.cMenu_Stammdaten_Arten_Wirbellose, Nothing, "Wirbellose", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                    oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Arten_Pflanzen.ToString, "Pflanzen", eMenuConstants.cMenu_Stammdaten_Arten_Pflanzen, Nothing, "Pflanzen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                    oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Arten_Pilze.ToString, "Pilze", eMenuConstants.cMenu_Stammdaten_Arten_Pilze, Nothing, "Pilze", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                     ' The separators split the single categories from "Alle Arten", and that in
                     ' turn from the tree view entry.
                     oclsControls.AddToolStripSeparator(oMenuStrip, "", Nothing)
 
-                    oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_AlleArten.ToString, "Alle Arten", eMenuConstants.Stammdaten_AlleArten, Nothing, "Alle Arten", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                    oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Arten_Alle.ToString, "Alle Arten", eMenuConstants.cMenu_Stammdaten_Arten_Alle, Nothing, "Alle Arten", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                     oclsControls.AddToolStripSeparator(oMenuStrip, "", Nothing)
 
                     ' The only entry in the Arten menu with an icon, hence ImageAndText.
-                    oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_ArtenBaum.ToString, "Artenbaum", eMenuConstants.Stammdaten_ArtenBaum, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Treeview_16x16), "Zeigt den Artenbaum an.", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
+                    oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Artenbaum.ToString, "Artenbaum", eMenuConstants.cMenu_Stammdaten_Artenbaum, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Treeview_16x16), "Zeigt den Artenbaum an.", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
 
                     ' The drop button's menu is its ContextMenuStrip, so the items only become
                     ' reachable through this assignment.
                     oButtonDropdown.ContextMenuStrip = oMenuStrip
 
-                    _KryptonDropButtons.Add(eMenuConstants.Stammdaten_Arten.ToString, oButtonDropdown)
+                    _KryptonDropButtons.Add(eMenuConstants.cMenu_Stammdaten_Arten.ToString, oButtonDropdown)
 
                 End If
 
                 ' Artengruppen, Herkunft and "Weitere Stammdaten" exist only outside
                 ' NaturDistrikt. NaturDistrikt reaches Herkunft through the BirdBase menu further
                 ' down instead.
-                If _App.Version.AppEdition <> eAppEdition.NaturDistrikt Then
-                    oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_Stammdaten_" & CInt(eMenuConstants.Stammdaten_Artengruppen).ToString, "Artengruppen", Nothing, eMenuConstants.Stammdaten_Artengruppen)
+                If _App.Version.AppEdition <> eAppEdition.BirdBase Then
+                    oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_Stammdaten_" & CInt(eMenuConstants.cMenu_Stammdaten_Artengruppen).ToString, "Artengruppen", Nothing, eMenuConstants.cMenu_Stammdaten_Artengruppen)
                     oButton.TabStop = False
 
-                    _KryptonButtons.Add(eMenuConstants.Stammdaten_Artengruppen.ToString, oButton)
+                    _KryptonButtons.Add(eMenuConstants.cMenu_Stammdaten_Artengruppen.ToString, oButton)
                 End If
 
                 ' Beobachter is the only Stammdaten button created in every edition.
-                oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_Stammdaten_" & CInt(eMenuConstants.Stammdaten_Beobachter).ToString, "Beobachter", Nothing, eMenuConstants.Stammdaten_Beobachter)
+                oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_Stammdaten_" & CInt(eMenuConstants.cMenu_Stammdaten_Beobachter).ToString, "Beobachter", Nothing, eMenuConstants.cMenu_Stammdaten_Beobachter)
                 oButton.TabStop = False
 
-                _KryptonButtons.Add(eMenuConstants.Stammdaten_Beobachter.ToString, oButton)
+                _KryptonButtons.Add(eMenuConstants.cMenu_Stammdaten_Beobachter.ToString, oButton)
 
-                If _App.Version.AppEdition <> eAppEdition.NaturDistrikt Then
+                If _App.Version.AppEdition <> eAppEdition.BirdBase Then
 
-                    oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_Stammdaten_" & CInt(eMenuConstants.Stammdaten_ArtenHerkunft).ToString, "Herkunft", Nothing, eMenuConstants.Stammdaten_ArtenHerkunft)
+                    oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_Stammdaten_" & CInt(eMenuConstants.cMenu_Stammdaten_Herkunft).ToString, "Herkunft", Nothing, eMenuConstants.cMenu_Stammdaten_Herkunft)
                     oButton.TabStop = False
 
-                    _KryptonButtons.Add(eMenuConstants.Stammdaten_ArtenHerkunft.ToString, oButton)
+                    _KryptonButtons.Add(eMenuConstants.cMenu_Stammdaten_Herkunft.ToString, oButton)
 
                     ' Reassigns oButtonDropdown from the Arten drop button to this one, so the
                     ' menu filled further down attaches here and the Arten menu set earlier stays
                     ' as it is.
-                    oButtonDropdown = Control_Create_KryptonDropButton(tlpPage, "cmd_Page_Stammdaten_" & CInt(eMenuConstants.Stammdaten_Weitere).ToString, "Weitere Stammdaten", Nothing, eMenuConstants.Stammdaten_Weitere, False)
+                    oButtonDropdown = Control_Create_KryptonDropButton(tlpPage, "cmd_Page_Stammdaten_" & CInt(eMenuConstants.cMenu_Stammdaten_WeitereStammdaten).ToString, "Weitere Stammdaten", Nothing, eMenuConstants.cMenu_Stammdaten_WeitereStammdaten, False)
                     oButtonDropdown.TabStop = False
 
-                    _KryptonDropButtons.Add(eMenuConstants.Stammdaten_Weitere.ToString, oButtonDropdown)
+                    _KryptonDropButtons.Add(eMenuConstants.cMenu_Stammdaten_WeitereStammdaten.ToString, oButtonDropdown)
 
                 End If
 
@@ -204,154 +204,154 @@ Partial Public Class ShortcutBar
                     ' add special species groups, age, database origin, habitats, map services,
                     ' locality details, quarter types and extra fields.
                     Select Case _App.Version.AppType
-                        Case eAppType.Artenerfassung, eAppType.ArtenerfassungBinnenfischerei
+                        Case eAppType.Home, eAppType.Home
 
                             ' Artengruppen is reachable both from this menu and from its own
                             ' button created above.
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Artengruppen.ToString, "Artengruppen", eMenuConstants.Stammdaten_Artengruppen, Nothing, "Artengruppen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Artengruppen.ToString, "Artengruppen", eMenuConstants.cMenu_Stammdaten_Artengruppen, Nothing, "Artengruppen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                             oclsControls.AddToolStripSeparator(oMenuStrip, "", Nothing)
 
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Atlanten.ToString, "Atlanten", eMenuConstants.Stammdaten_Atlanten, Nothing, "Atlanten", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Atlanten.ToString, "Atlanten", eMenuConstants.cMenu_Stammdaten_Atlanten, Nothing, "Atlanten", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
                             ' Literatur is the only entry in this list with an icon, hence
                             ' ImageAndText.
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Literatur.ToString, "Literatur", eMenuConstants.Stammdaten_Literatur, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Book_16x16), "Literatur", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_MuseumBai.ToString, "Sammlungen", eMenuConstants.Stammdaten_MuseumBai, Nothing, "Sammlungen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Literatur.ToString, "Literatur", eMenuConstants.cMenu_Stammdaten_Literatur, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Book_16x16), "Literatur", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Sammlungen.ToString, "Sammlungen", eMenuConstants.cMenu_Stammdaten_Sammlungen, Nothing, "Sammlungen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                             oclsControls.AddToolStripSeparator(oMenuStrip, "", Nothing)
 
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Biotoptypen.ToString, "Biotoptypen", eMenuConstants.Stammdaten_Biotoptypen, Nothing, "Biotoptypen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Einheiten.ToString, "Einheiten", eMenuConstants.Stammdaten_Einheiten, Nothing, "Einheiten", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Biotoptypen.ToString, "Biotoptypen", eMenuConstants.cMenu_Stammdaten_Biotoptypen, Nothing, "Biotoptypen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Einheiten.ToString, "Einheiten", eMenuConstants.cMenu_Stammdaten_Einheiten, Nothing, "Einheiten", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_FFH_Bewertung_Arten.ToString, "FFH-Monitoring: " & " Bewertungsmerkmale (Arten)", eMenuConstants.Stammdaten_FFH_Bewertung_Arten, Nothing, "FFH-Monitoring: Bewertungsmerkmale (Arten)", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_FFH_Bewertung_LRT.ToString, "FFH-Monitoring: " & "Bewertungsmerkmale (LRT)", eMenuConstants.Stammdaten_FFH_Bewertung_LRT, Nothing, "FFH-Monitoring: Bewertungsmerkmale (LRT)", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_FFH_LRT.ToString, "FFH-Monitoring: " & "LRT", eMenuConstants.Stammdaten_FFH_LRT, Nothing, "FFH-Monitoring: LRT", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_FFH_KBS.ToString, "FFH-Monitoring: " & " Bewertungsmerkmale (Arten)", eMenuConstants.cMenu_Stammdaten_FFH_KBS, Nothing, "FFH-Monitoring: Bewertungsmerkmale (Arten)", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_FFH_KBSLRT.ToString, "FFH-Monitoring: " & "Bewertungsmerkmale (LRT)", eMenuConstants.cMenu_Stammdaten_FFH_KBSLRT, Nothing, "FFH-Monitoring: Bewertungsmerkmale (LRT)", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_FFH_LRT.ToString, "FFH-Monitoring: " & "LRT", eMenuConstants.cMenu_Stammdaten_FFH_LRT, Nothing, "FFH-Monitoring: LRT", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_GeoElemente.ToString, "Geographische Elemente", eMenuConstants.Stammdaten_GeoElemente, Nothing, "Geographische Elemente", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Gewaesser.ToString, "Gewässer", eMenuConstants.Stammdaten_Gewaesser, Nothing, "Gewässer", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Nachweistypen.ToString, "Nachweistypen", eMenuConstants.Stammdaten_Nachweistypen, Nothing, "Nachweistypen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Lokaltypen.ToString, "Ortstypen", eMenuConstants.Stammdaten_Lokaltypen, Nothing, "Ortstypen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_GeographicItems.ToString, "Geographische Elemente", eMenuConstants.cMenu_Stammdaten_GeographicItems, Nothing, "Geographische Elemente", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Gewaesser.ToString, "Gewässer", eMenuConstants.cMenu_Stammdaten_Gewaesser, Nothing, "Gewässer", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Nachweistypen.ToString, "Nachweistypen", eMenuConstants.cMenu_Stammdaten_Nachweistypen, Nothing, "Nachweistypen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Ortstypen.ToString, "Ortstypen", eMenuConstants.cMenu_Stammdaten_Ortstypen, Nothing, "Ortstypen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Quality.ToString, "Qualität", eMenuConstants.Stammdaten_Quality, Nothing, "Qualität", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Quelle.ToString, "Quelle", eMenuConstants.Stammdaten_Quelle, Nothing, "Quelle", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Region.ToString, "Region", eMenuConstants.Stammdaten_Region, Nothing, "Region", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Reproduktion.ToString, "Reproduktion", eMenuConstants.Stammdaten_Reproduktion, Nothing, "Reproduktion", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Qualitaet.ToString, "Qualität", eMenuConstants.cMenu_Stammdaten_Qualitaet, Nothing, "Qualität", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Quellen.ToString, "Quelle", eMenuConstants.cMenu_Stammdaten_Quellen, Nothing, "Quelle", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Regionen.ToString, "Region", eMenuConstants.cMenu_Stammdaten_Regionen, Nothing, "Region", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Reproduktion.ToString, "Reproduktion", eMenuConstants.cMenu_Stammdaten_Reproduktion, Nothing, "Reproduktion", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Toleranz.ToString, "Toleranz", eMenuConstants.Stammdaten_Toleranz, Nothing, "Toleranz", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Zustand.ToString, "Verhalten/Zustand", eMenuConstants.Stammdaten_Zustand, Nothing, "Verhalten/Zustand", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Toleranz.ToString, "Toleranz", eMenuConstants.cMenu_Stammdaten_Toleranz, Nothing, "Toleranz", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Verhalten.ToString, "Verhalten/Zustand", eMenuConstants.cMenu_Stammdaten_Verhalten, Nothing, "Verhalten/Zustand", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                             oButtonDropdown.ContextMenuStrip = oMenuStrip
 
                         ' Ends with the custom SQL entry, but without the user management and work
                         ' order entries of the next group.
-                        Case eAppType.ArtenerfassungErweitert, eAppType.Gewaesserkataster
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Artengruppen.ToString, "Artengruppen", eMenuConstants.Stammdaten_Artengruppen, Nothing, "Artengruppen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Artengruppen_Special.ToString, "Spezielle Artengruppen", eMenuConstants.Stammdaten_Artengruppen_Special, Nothing, "Spezielle Artengruppen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                        Case eAppType.Professional, eAppType.Professional
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Artengruppen.ToString, "Artengruppen", eMenuConstants.cMenu_Stammdaten_Artengruppen, Nothing, "Artengruppen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_SpezielleArtengruppen.ToString, "Spezielle Artengruppen", eMenuConstants.cMenu_Stammdaten_SpezielleArtengruppen, Nothing, "Spezielle Artengruppen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                             oclsControls.AddToolStripSeparator(oMenuStrip, "", Nothing)
 
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Atlanten.ToString, "Atlanten", eMenuConstants.Stammdaten_Atlanten, Nothing, "Atlanten", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Literatur.ToString, "Literatur", eMenuConstants.Stammdaten_Literatur, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Book_16x16), "Literatur", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_MuseumBai.ToString, "Sammlungen", eMenuConstants.Stammdaten_MuseumBai, Nothing, "Sammlungen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Atlanten.ToString, "Atlanten", eMenuConstants.cMenu_Stammdaten_Atlanten, Nothing, "Atlanten", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Literatur.ToString, "Literatur", eMenuConstants.cMenu_Stammdaten_Literatur, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Book_16x16), "Literatur", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Sammlungen.ToString, "Sammlungen", eMenuConstants.cMenu_Stammdaten_Sammlungen, Nothing, "Sammlungen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                             oclsControls.AddToolStripSeparator(oMenuStrip, "", Nothing)
 
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Akt.ToString, "Alter", eMenuConstants.Stammdaten_Akt, Nothing, "Alter", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Biotoptypen.ToString, "Biotoptypen", eMenuConstants.Stammdaten_Biotoptypen, Nothing, "Biotoptypen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Datenbankherkunft.ToString, "Datenbankherkunft", eMenuConstants.Stammdaten_Datenbankherkunft, Nothing, "Datenbankherkunft", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Einheiten.ToString, "Einheiten", eMenuConstants.Stammdaten_Einheiten, Nothing, "Einheiten", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Alter.ToString, "Alter", eMenuConstants.cMenu_Stammdaten_Alter, Nothing, "Alter", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Biotoptypen.ToString, "Biotoptypen", eMenuConstants.cMenu_Stammdaten_Biotoptypen, Nothing, "Biotoptypen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Datenbankherkunft.ToString, "Datenbankherkunft", eMenuConstants.cMenu_Stammdaten_Datenbankherkunft, Nothing, "Datenbankherkunft", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Einheiten.ToString, "Einheiten", eMenuConstants.cMenu_Stammdaten_Einheiten, Nothing, "Einheiten", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
 
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_FFH_Bewertung_Arten.ToString, "FFH-Monitoring: " & "Bewertungsmerkmale (Arten)", eMenuConstants.Stammdaten_FFH_Bewertung_Arten, Nothing, "FFH-Monitoring: Bewertungsmerkmale (Arten)", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_FFH_Bewertung_LRT.ToString, "FFH-Monitoring: " & "Bewertungsmerkmale (LRT)", eMenuConstants.Stammdaten_FFH_Bewertung_LRT, Nothing, "FFH-Monitoring: Bewertungsmerkmale (LRT)", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_FFH_LRT.ToString, "FFH-Monitoring: " & "LRT", eMenuConstants.Stammdaten_FFH_LRT, Nothing, "FFH-Monitoring: LRT", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_FFH_KBS.ToString, "FFH-Monitoring: " & "Bewertungsmerkmale (Arten)", eMenuConstants.cMenu_Stammdaten_FFH_KBS, Nothing, "FFH-Monitoring: Bewertungsmerkmale (Arten)", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_FFH_KBSLRT.ToString, "FFH-Monitoring: " & "Bewertungsmerkmale (LRT)", eMenuConstants.cMenu_Stammdaten_FFH_KBSLRT, Nothing, "FFH-Monitoring: Bewertungsmerkmale (LRT)", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_FFH_LRT.ToString, "FFH-Monitoring: " & "LRT", eMenuConstants.cMenu_Stammdaten_FFH_LRT, Nothing, "FFH-Monitoring: LRT", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_GeoElemente.ToString, "Geographische Elemente", eMenuConstants.Stammdaten_GeoElemente, Nothing, "Geographische Elemente", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Gewaesser.ToString, "Gewässer", eMenuConstants.Stammdaten_Gewaesser, Nothing, "Gewässer", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Habitate.ToString, "Habitate", eMenuConstants.Stammdaten_Habitate, Nothing, "Habitate", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_GeographicItems.ToString, "Geographische Elemente", eMenuConstants.cMenu_Stammdaten_GeographicItems, Nothing, "Geographische Elemente", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Gewaesser.ToString, "Gewässer", eMenuConstants.cMenu_Stammdaten_Gewaesser, Nothing, "Gewässer", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Habitate.ToString, "Habitate", eMenuConstants.cMenu_Stammdaten_Habitate, Nothing, "Habitate", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_WMS.ToString, "Kartendienste (WMS)", eMenuConstants.Stammdaten_WMS, Nothing, "Kartendienste (WMS)", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_WMTS.ToString, "Kartendienste (WMTS)", eMenuConstants.Stammdaten_WMTS, Nothing, "Kartendienste (WMTS)", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_WMS.ToString, "Kartendienste (WMS)", eMenuConstants.cMenu_Stammdaten_WMS, Nothing, "Kartendienste (WMS)", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_WMTS.ToString, "Kartendienste (WMTS)", eMenuConstants.cMenu_Stammdaten_WMTS, Nothing, "Kartendienste (WMTS)", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Nachweistypen.ToString, "Nachweistypen", eMenuConstants.Stammdaten_Nachweistypen, Nothing, "Nachweistypen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Lokaltypen.ToString, "Ortstypen", eMenuConstants.Stammdaten_Lokaltypen, Nothing, "Ortstypen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Locality.ToString, "Ortsdetails", eMenuConstants.Stammdaten_Locality, Nothing, "Ortsdetails", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_OLRef.ToString, "Ortsdetail-Referenzen", eMenuConstants.Stammdaten_OLRef, Nothing, "Ortsdetail-Referenzen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Nachweistypen.ToString, "Nachweistypen", eMenuConstants.cMenu_Stammdaten_Nachweistypen, Nothing, "Nachweistypen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Ortstypen.ToString, "Ortstypen", eMenuConstants.cMenu_Stammdaten_Ortstypen, Nothing, "Ortstypen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Ortsdetails.ToString, "Ortsdetails", eMenuConstants.cMenu_Stammdaten_Ortsdetails, Nothing, "Ortsdetails", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Ortsdetail_Referenzen.ToString, "Ortsdetail-Referenzen", eMenuConstants.cMenu_Stammdaten_Ortsdetail_Referenzen, Nothing, "Ortsdetail-Referenzen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Quality.ToString, "Qualität", eMenuConstants.Stammdaten_Quality, Nothing, "Qualität", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_QuarterType.ToString, "Quartiertyp", eMenuConstants.Stammdaten_QuarterType, Nothing, "Quartiertyp", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Quelle.ToString, "Quelle", eMenuConstants.Stammdaten_Quelle, Nothing, "Quelle", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Region.ToString, "Region", eMenuConstants.Stammdaten_Region, Nothing, "Region", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Reproduktion.ToString, "Reproduktion", eMenuConstants.Stammdaten_Reproduktion, Nothing, "Reproduktion", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Qualitaet.ToString, "Qualität", eMenuConstants.cMenu_Stammdaten_Qualitaet, Nothing, "Qualität", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Quartiertypen.ToString, "Quartiertyp", eMenuConstants.cMenu_Stammdaten_Quartiertypen, Nothing, "Quartiertyp", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Quellen.ToString, "Quelle", eMenuConstants.cMenu_Stammdaten_Quellen, Nothing, "Quelle", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Regionen.ToString, "Region", eMenuConstants.cMenu_Stammdaten_Regionen, Nothing, "Region", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Reproduktion.ToString, "Reproduktion", eMenuConstants.cMenu_Stammdaten_Reproduktion, Nothing, "Reproduktion", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Toleranz.ToString, "Toleranz", eMenuConstants.Stammdaten_Toleranz, Nothing, "Toleranz", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Zustand.ToString, "Verhalten/Zustand", eMenuConstants.Stammdaten_Zustand, Nothing, "Verhalten/Zustand", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Toleranz.ToString, "Toleranz", eMenuConstants.cMenu_Stammdaten_Toleranz, Nothing, "Toleranz", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Verhalten.ToString, "Verhalten/Zustand", eMenuConstants.cMenu_Stammdaten_Verhalten, Nothing, "Verhalten/Zustand", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_ExtraData.ToString, "Zusatzfelder", eMenuConstants.Stammdaten_ExtraData, Nothing, "Zusatzfelder", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_ExD_Werte.ToString, "Zusatzfeld-Referenzen", eMenuConstants.Stammdaten_ExD_Werte, Nothing, "Zusatzfeld-Referenzen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Zusatzfelder.ToString, "Zusatzfelder", eMenuConstants.cMenu_Stammdaten_Zusatzfelder, Nothing, "Zusatzfelder", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Zusatzfeld_Referenzen.ToString, "Zusatzfeld-Referenzen", eMenuConstants.cMenu_Stammdaten_Zusatzfeld_Referenzen, Nothing, "Zusatzfeld-Referenzen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                             oclsControls.AddToolStripSeparator(oMenuStrip, "", Nothing)
 
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_CustomSQLStatements.ToString, "Benutzerdefinierte SQL-Statements", eMenuConstants.Stammdaten_CustomSQLStatements, Nothing, "Benutzerdefinierte SQL-Statements", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_SQLStatements.ToString, "Benutzerdefinierte SQL-Statements", eMenuConstants.cMenu_Stammdaten_SQLStatements, Nothing, "Benutzerdefinierte SQL-Statements", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                             oButtonDropdown.ContextMenuStrip = oMenuStrip
                         ' The longest list, and the only group with Benutzerverwaltung and
                         ' Arbeitsaufträge.
-                        Case eAppType.MultiBase, eAppType.MultiBasePath, eAppType.Artenschutz
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Artengruppen.ToString, "Artengruppen", eMenuConstants.Stammdaten_Artengruppen, Nothing, "Artengruppen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Artengruppen_Special.ToString, "Spezielle Artengruppen", eMenuConstants.Stammdaten_Artengruppen_Special, Nothing, "Spezielle Artengruppen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                        Case eAppType.Server, eAppType.Server, eAppType.Server
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Artengruppen.ToString, "Artengruppen", eMenuConstants.cMenu_Stammdaten_Artengruppen, Nothing, "Artengruppen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_SpezielleArtengruppen.ToString, "Spezielle Artengruppen", eMenuConstants.cMenu_Stammdaten_SpezielleArtengruppen, Nothing, "Spezielle Artengruppen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                             oclsControls.AddToolStripSeparator(oMenuStrip, "", Nothing)
 
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Atlanten.ToString, "Atlanten", eMenuConstants.Stammdaten_Atlanten, Nothing, "Atlanten", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Literatur.ToString, "Literatur", eMenuConstants.Stammdaten_Literatur, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Book_16x16), "Literatur", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_MuseumBai.ToString, "Sammlungen", eMenuConstants.Stammdaten_MuseumBai, Nothing, "Sammlungen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Atlanten.ToString, "Atlanten", eMenuConstants.cMenu_Stammdaten_Atlanten, Nothing, "Atlanten", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Literatur.ToString, "Literatur", eMenuConstants.cMenu_Stammdaten_Literatur, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Book_16x16), "Literatur", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Sammlungen.ToString, "Sammlungen", eMenuConstants.cMenu_Stammdaten_Sammlungen, Nothing, "Sammlungen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                             oclsControls.AddToolStripSeparator(oMenuStrip, "", Nothing)
 
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Akt.ToString, "Alter", eMenuConstants.Stammdaten_Akt, Nothing, "Alter", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Biotoptypen.ToString, "Biotoptypen", eMenuConstants.Stammdaten_Biotoptypen, Nothing, "Biotoptypen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Datenbankherkunft.ToString, "Datenbankherkunft", eMenuConstants.Stammdaten_Datenbankherkunft, Nothing, "Datenbankherkunft", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Einheiten.ToString, "Einheiten", eMenuConstants.Stammdaten_Einheiten, Nothing, "Einheiten", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Alter.ToString, "Alter", eMenuConstants.cMenu_Stammdaten_Alter, Nothing, "Alter", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Biotoptypen.ToString, "Biotoptypen", eMenuConstants.cMenu_Stammdaten_Biotoptypen, Nothing, "Biotoptypen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Datenbankherkunft.ToString, "Datenbankherkunft", eMenuConstants.cMenu_Stammdaten_Datenbankherkunft, Nothing, "Datenbankherkunft", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Einheiten.ToString, "Einheiten", eMenuConstants.cMenu_Stammdaten_Einheiten, Nothing, "Einheiten", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_FFH_Bewertung_Arten.ToString, "FFH-Monitoring: " & "Bewertungsmerkmale (Arten)", eMenuConstants.Stammdaten_FFH_Bewertung_Arten, Nothing, "FFH-Monitoring: Bewertungsmerkmale (Arten)", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_FFH_Bewertung_LRT.ToString, "FFH-Monitoring: " & "Bewertungsmerkmale (LRT)", eMenuConstants.Stammdaten_FFH_Bewertung_LRT, Nothing, "FFH-Monitoring: Bewertungsmerkmale (LRT)", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_FFH_LRT.ToString, "FFH-Monitoring: " & "LRT", eMenuConstants.Stammdaten_FFH_LRT, Nothing, "FFH-Monitoring: LRT", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_FFH_KBS.ToString, "FFH-Monitoring: " & "Bewertungsmerkmale (Arten)", eMenuConstants.cMenu_Stammdaten_FFH_KBS, Nothing, "FFH-Monitoring: Bewertungsmerkmale (Arten)", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_FFH_KBSLRT.ToString, "FFH-Monitoring: " & "Bewertungsmerkmale (LRT)", eMenuConstants.cMenu_Stammdaten_FFH_KBSLRT, Nothing, "FFH-Monitoring: Bewertungsmerkmale (LRT)", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_FFH_LRT.ToString, "FFH-Monitoring: " & "LRT", eMenuConstants.cMenu_Stammdaten_FFH_LRT, Nothing, "FFH-Monitoring: LRT", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_GeoElemente.ToString, "Geographische Elemente", eMenuConstants.Stammdaten_GeoElemente, Nothing, "Geographische Elemente", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Gewaesser.ToString, "Gewässer", eMenuConstants.Stammdaten_Gewaesser, Nothing, "Gewässer", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Habitate.ToString, "Habitate", eMenuConstants.Stammdaten_Habitate, Nothing, "Habitate", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_GeographicItems.ToString, "Geographische Elemente", eMenuConstants.cMenu_Stammdaten_GeographicItems, Nothing, "Geographische Elemente", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Gewaesser.ToString, "Gewässer", eMenuConstants.cMenu_Stammdaten_Gewaesser, Nothing, "Gewässer", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Habitate.ToString, "Habitate", eMenuConstants.cMenu_Stammdaten_Habitate, Nothing, "Habitate", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_WMS.ToString, "Kartendienste (WMS)", eMenuConstants.Stammdaten_WMS, Nothing, "Kartendienste (WMS)", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_WMTS.ToString, "Kartendienste (WMTS)", eMenuConstants.Stammdaten_WMTS, Nothing, "Kartendienste (WMTS)", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_WMS.ToString, "Kartendienste (WMS)", eMenuConstants.cMenu_Stammdaten_WMS, Nothing, "Kartendienste (WMS)", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_WMTS.ToString, "Kartendienste (WMTS)", eMenuConstants.cMenu_Stammdaten_WMTS, Nothing, "Kartendienste (WMTS)", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Nachweistypen.ToString, "Nachweistypen", eMenuConstants.Stammdaten_Nachweistypen, Nothing, "Nachweistypen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Lokaltypen.ToString, "Ortstypen", eMenuConstants.Stammdaten_Lokaltypen, Nothing, "Ortstypen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Locality.ToString, "Ortsdetails", eMenuConstants.Stammdaten_Locality, Nothing, "Ortsdetails", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_OLRef.ToString, "Ortsdetail-Referenzen", eMenuConstants.Stammdaten_OLRef, Nothing, "Ortsdetail-Referenzen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Nachweistypen.ToString, "Nachweistypen", eMenuConstants.cMenu_Stammdaten_Nachweistypen, Nothing, "Nachweistypen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Ortstypen.ToString, "Ortstypen", eMenuConstants.cMenu_Stammdaten_Ortstypen, Nothing, "Ortstypen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Ortsdetails.ToString, "Ortsdetails", eMenuConstants.cMenu_Stammdaten_Ortsdetails, Nothing, "Ortsdetails", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Ortsdetail_Referenzen.ToString, "Ortsdetail-Referenzen", eMenuConstants.cMenu_Stammdaten_Ortsdetail_Referenzen, Nothing, "Ortsdetail-Referenzen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Quality.ToString, "Qualität", eMenuConstants.Stammdaten_Quality, Nothing, "Qualität", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_QuarterType.ToString, "Quartiertyp", eMenuConstants.Stammdaten_QuarterType, Nothing, "Quartiertyp", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Quelle.ToString, "Quelle", eMenuConstants.Stammdaten_Quelle, Nothing, "Quelle", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Region.ToString, "Region", eMenuConstants.Stammdaten_Region, Nothing, "Region", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Reproduktion.ToString, "Reproduktion", eMenuConstants.Stammdaten_Reproduktion, Nothing, "Reproduktion", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Qualitaet.ToString, "Qualität", eMenuConstants.cMenu_Stammdaten_Qualitaet, Nothing, "Qualität", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Quartiertypen.ToString, "Quartiertyp", eMenuConstants.cMenu_Stammdaten_Quartiertypen, Nothing, "Quartiertyp", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Quellen.ToString, "Quelle", eMenuConstants.cMenu_Stammdaten_Quellen, Nothing, "Quelle", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Regionen.ToString, "Region", eMenuConstants.cMenu_Stammdaten_Regionen, Nothing, "Region", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Reproduktion.ToString, "Reproduktion", eMenuConstants.cMenu_Stammdaten_Reproduktion, Nothing, "Reproduktion", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Toleranz.ToString, "Toleranz", eMenuConstants.Stammdaten_Toleranz, Nothing, "Toleranz", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Zustand.ToString, "Verhalten/Zustand", eMenuConstants.Stammdaten_Zustand, Nothing, "Verhalten/Zustand", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Toleranz.ToString, "Toleranz", eMenuConstants.cMenu_Stammdaten_Toleranz, Nothing, "Toleranz", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Verhalten.ToString, "Verhalten/Zustand", eMenuConstants.cMenu_Stammdaten_Verhalten, Nothing, "Verhalten/Zustand", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_ExtraData.ToString, "Zusatzfelder", eMenuConstants.Stammdaten_ExtraData, Nothing, "Zusatzfelder", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_ExD_Werte.ToString, "Zusatzfeld-Referenzen", eMenuConstants.Stammdaten_ExD_Werte, Nothing, "Zusatzfeld-Referenzen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Zusatzfelder.ToString, "Zusatzfelder", eMenuConstants.cMenu_Stammdaten_Zusatzfelder, Nothing, "Zusatzfelder", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Zusatzfeld_Referenzen.ToString, "Zusatzfeld-Referenzen", eMenuConstants.cMenu_Stammdaten_Zusatzfeld_Referenzen, Nothing, "Zusatzfeld-Referenzen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                             oclsControls.AddToolStripSeparator(oMenuStrip, "", Nothing)
 
                             ' The tooltip text is empty for this entry, while the other entries
                             ' repeat their caption as tooltip.
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Benutzerverwaltung.ToString, "Benutzerverwaltung", eMenuConstants.Stammdaten_Benutzerverwaltung, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.User), "", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_CustomSQLStatements.ToString, "Benutzerdefinierte SQL-Statements", eMenuConstants.Stammdaten_CustomSQLStatements, Nothing, "Benutzerdefinierte SQL-Statements", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Benutzerverwaltung.ToString, "Benutzerverwaltung", eMenuConstants.cMenu_Stammdaten_Benutzerverwaltung, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.User), "", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_SQLStatements.ToString, "Benutzerdefinierte SQL-Statements", eMenuConstants.cMenu_Stammdaten_SQLStatements, Nothing, "Benutzerdefinierte SQL-Statements", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                             oclsControls.AddToolStripSeparator(oMenuStrip, "", Nothing)
 
-                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Arbeitsauftraege.ToString, "Arbeitsaufträge (MultiBaseCS Service)", eMenuConstants.Stammdaten_Arbeitsauftraege, Nothing, "Arbeitsaufträge (MultiBaseCS Service)", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                            oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_WorkerItems.ToString, "Arbeitsaufträge (MultiBaseCS Service)", eMenuConstants.cMenu_Stammdaten_WorkerItems, Nothing, "Arbeitsaufträge (MultiBaseCS Service)", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                             oButtonDropdown.ContextMenuStrip = oMenuStrip
 
@@ -363,14 +363,14 @@ Partial Public Class ShortcutBar
                 ' cannot be found there by menu constant. Each assignment overwrites oButton; only
                 ' TabStop is set on each.
                 Select Case _App.Version.AppEdition
-                    Case eAppEdition.NaturDistrikt
-                        oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_Stammdaten_" & CInt(eMenuConstants.Stammdaten_Brieftypen).ToString, "Brieftypen", Nothing, eMenuConstants.Stammdaten_Brieftypen)
+                    Case eAppEdition.BirdBase
+                        oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_Stammdaten_" & CInt(eMenuConstants.cMenu_Stammdaten_BirdBase_Brieftypen).ToString, "Brieftypen", Nothing, eMenuConstants.cMenu_Stammdaten_BirdBase_Brieftypen)
                         oButton.TabStop = False
 
-                        oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_Stammdaten_" & CInt(eMenuConstants.Stammdaten_Ringserien).ToString, "Ringserien", Nothing, eMenuConstants.Stammdaten_Ringserien)
+                        oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_Stammdaten_" & CInt(eMenuConstants.cMenu_Stammdaten_BirdBase_Ringserien).ToString, "Ringserien", Nothing, eMenuConstants.cMenu_Stammdaten_BirdBase_Ringserien)
                         oButton.TabStop = False
 
-                        oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_Stammdaten_" & CInt(eMenuConstants.Stammdaten_Zentralen).ToString, "Zentralen", Nothing, eMenuConstants.Stammdaten_Zentralen)
+                        oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_Stammdaten_" & CInt(eMenuConstants.cMenu_Stammdaten_BirdBase_Zentralen).ToString, "Zentralen", Nothing, eMenuConstants.cMenu_Stammdaten_BirdBase_Zentralen)
                         oButton.TabStop = False
 
                 End Select
@@ -380,91 +380,91 @@ Partial Public Class ShortcutBar
                 ' change that. Outside NaturDistrikt the page ends up with both a "Weitere
                 ' Stammdaten" and a "Stammdaten BatBase" drop button.
                 Select Case _App.Version.AppEdition
-                    Case eAppEdition.NaturDistrikt
+                    Case eAppEdition.BirdBase
                         ' Unlike the BatBase drop button in the other branch, this one is not
                         ' added to _KryptonDropButtons.
-                        oButtonDropdown = Control_Create_KryptonDropButton(tlpPage, "cmd_Page_Stammdaten_" & CInt(eMenuConstants.Stammdaten_Weitere_BirdBase).ToString, "Weitere Stammdaten", Nothing, eMenuConstants.Stammdaten_Weitere_BirdBase, False)
+                        oButtonDropdown = Control_Create_KryptonDropButton(tlpPage, "cmd_Page_Stammdaten_" & CInt(eMenuConstants.cMenu_Stammdaten_WeitereStammdatenBirdBase).ToString, "Weitere Stammdaten", Nothing, eMenuConstants.cMenu_Stammdaten_WeitereStammdatenBirdBase, False)
                         oButtonDropdown.TabStop = False
 
                         oMenuStrip = New ContextMenuStrip
 
                         oMenuStrip.Name = "Mnu_WeitereStammdatenBirdBase"
 
-                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Meldestatus_Aliastyp.ToString, "Aliastypen für Ringe", eMenuConstants.Stammdaten_Meldestatus_Aliastyp, Nothing, "Aliastyp", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_BirdBase_Aliastypen.ToString, "Aliastypen für Ringe", eMenuConstants.cMenu_Stammdaten_BirdBase_Aliastypen, Nothing, "Aliastyp", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
-                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Beringerstatus.ToString, "Beringerstatus", eMenuConstants.Stammdaten_Beringerstatus, Nothing, "Beringerstatus", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_BirdBase_BeringerStatus.ToString, "Beringerstatus", eMenuConstants.cMenu_Stammdaten_BirdBase_BeringerStatus, Nothing, "Beringerstatus", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                         oclsControls.AddToolStripSeparator(oMenuStrip, "", Nothing)
 
                         ' Caption and tooltip differ for these entries: the tooltip uses the short
                         ' "B-Status" form, and Beringungsstatus2 is captioned "Brutstatus".
-                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Beringungsstatus1.ToString, "Beringungsstatus 1", eMenuConstants.Stammdaten_Beringungsstatus1, Nothing, "B-Status 1", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Beringungsstatus2.ToString, "Brutstatus", eMenuConstants.Stammdaten_Beringungsstatus2, Nothing, "B-Status 2", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Beringungsstatus3.ToString, "Beringungsstatus 3", eMenuConstants.Stammdaten_Beringungsstatus3, Nothing, "B-Status 3", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Beringungsstatus4.ToString, "Beringungsstatus 4", eMenuConstants.Stammdaten_Beringungsstatus4, Nothing, "B-Status 4", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_BirdBase_BStatus1.ToString, "Beringungsstatus 1", eMenuConstants.cMenu_Stammdaten_BirdBase_BStatus1, Nothing, "B-Status 1", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_BirdBase_BStatus2.ToString, "Brutstatus", eMenuConstants.cMenu_Stammdaten_BirdBase_BStatus2, Nothing, "B-Status 2", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_BirdBase_BStatus3.ToString, "Beringungsstatus 3", eMenuConstants.cMenu_Stammdaten_BirdBase_BStatus3, Nothing, "B-Status 3", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_BirdBase_BStatus4.ToString, "Beringungsstatus 4", eMenuConstants.cMenu_Stammdaten_BirdBase_BStatus4, Nothing, "B-Status 4", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                         oclsControls.AddToolStripSeparator(oMenuStrip, "", Nothing)
 
-                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Fundstatus.ToString, "Fundstatus", eMenuConstants.Stammdaten_Fundstatus, Nothing, "Fundstatus", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Fundursachen.ToString, "Fundursachen", eMenuConstants.Stammdaten_Fundursachen, Nothing, "Fundursachen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Fundzustaende.ToString, "Fundzustände", eMenuConstants.Stammdaten_Fundzustaende, Nothing, "Fundzustand", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_BirdBase_Fundstatus.ToString, "Fundstatus", eMenuConstants.cMenu_Stammdaten_BirdBase_Fundstatus, Nothing, "Fundstatus", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_BirdBase_Fundursachen.ToString, "Fundursachen", eMenuConstants.cMenu_Stammdaten_BirdBase_Fundursachen, Nothing, "Fundursachen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_BirdBase_Fundzustand.ToString, "Fundzustände", eMenuConstants.cMenu_Stammdaten_BirdBase_Fundzustand, Nothing, "Fundzustand", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                         oclsControls.AddToolStripSeparator(oMenuStrip, "", Nothing)
 
-                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Mitteilung.ToString, "Mitteilungen", eMenuConstants.Stammdaten_Mitteilung, Nothing, "Mitteilungen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_BirdBase_Mitteilungen.ToString, "Mitteilungen", eMenuConstants.cMenu_Stammdaten_BirdBase_Mitteilungen, Nothing, "Mitteilungen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
-                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Meldestatus_Farbe.ToString, "Ringfarben", eMenuConstants.Stammdaten_Meldestatus_Farbe, Nothing, "Ringfarbe", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Meldestatus_Material.ToString, "Ringmaterial", eMenuConstants.Stammdaten_Meldestatus_Material, Nothing, "Ringmaterial", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-
-                        oclsControls.AddToolStripSeparator(oMenuStrip, "", Nothing)
-
-                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Sonderkennzeichen_Art.ToString, "Sonderkennzeichen (Art)", eMenuConstants.Stammdaten_Sonderkennzeichen_Art, Nothing, "Sonderkennzeichen (Art)", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Sonderkennzeichen_Inhalt.ToString, "Sonderkennzeichen (Inhalt)", eMenuConstants.Stammdaten_Sonderkennzeichen_Inhalt, Nothing, "Sonderkennzeichen (Inhalt)", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_BatBase_Ringfarben.ToString, "Ringfarben", eMenuConstants.cMenu_Stammdaten_BatBase_Ringfarben, Nothing, "Ringfarbe", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_BirdBase_Ringmaterial.ToString, "Ringmaterial", eMenuConstants.cMenu_Stammdaten_BirdBase_Ringmaterial, Nothing, "Ringmaterial", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                         oclsControls.AddToolStripSeparator(oMenuStrip, "", Nothing)
 
-                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Ringverifikation.ToString, "Verifikation des Ringes", eMenuConstants.Stammdaten_Ringverifikation, Nothing, "Verifikation (Ring)", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Verweistypen.ToString, "Verweistypen für Ringe", eMenuConstants.Stammdaten_Verweistypen, Nothing, "Verweistypen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_BirdBase_Sonderkennzeichen_Art.ToString, "Sonderkennzeichen (Art)", eMenuConstants.cMenu_Stammdaten_BirdBase_Sonderkennzeichen_Art, Nothing, "Sonderkennzeichen (Art)", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_BirdBase_Sonderkennzeichen_Inhalt.ToString, "Sonderkennzeichen (Inhalt)", eMenuConstants.cMenu_Stammdaten_BirdBase_Sonderkennzeichen_Inhalt, Nothing, "Sonderkennzeichen (Inhalt)", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                         oclsControls.AddToolStripSeparator(oMenuStrip, "", Nothing)
 
-                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Akt.ToString, "Alter", eMenuConstants.Stammdaten_Akt, Nothing, "Alter", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_ArtenHerkunft.ToString, "Herkunft", eMenuConstants.Stammdaten_ArtenHerkunft, Nothing, "Herkunft", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Lokaltypen.ToString, "Ortstypen", eMenuConstants.Stammdaten_Lokaltypen, Nothing, "Ortstypen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Locality.ToString, "Ortsdetails", eMenuConstants.Stammdaten_Locality, Nothing, "Ortsdetails", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_OLRef.ToString, "Ortsdetail-Referenzen", eMenuConstants.Stammdaten_OLRef, Nothing, "Ortsdetail-Referenzen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Toleranz.ToString, "Toleranz", eMenuConstants.Stammdaten_Toleranz, Nothing, "Toleranz", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_BirdBase_VerifikationRing.ToString, "Verifikation des Ringes", eMenuConstants.cMenu_Stammdaten_BirdBase_VerifikationRing, Nothing, "Verifikation (Ring)", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_BirdBase_Verweistyp.ToString, "Verweistypen für Ringe", eMenuConstants.cMenu_Stammdaten_BirdBase_Verweistyp, Nothing, "Verweistypen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+
+                        oclsControls.AddToolStripSeparator(oMenuStrip, "", Nothing)
+
+                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Alter.ToString, "Alter", eMenuConstants.cMenu_Stammdaten_Alter, Nothing, "Alter", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Herkunft.ToString, "Herkunft", eMenuConstants.cMenu_Stammdaten_Herkunft, Nothing, "Herkunft", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Ortstypen.ToString, "Ortstypen", eMenuConstants.cMenu_Stammdaten_Ortstypen, Nothing, "Ortstypen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Ortsdetails.ToString, "Ortsdetails", eMenuConstants.cMenu_Stammdaten_Ortsdetails, Nothing, "Ortsdetails", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Ortsdetail_Referenzen.ToString, "Ortsdetail-Referenzen", eMenuConstants.cMenu_Stammdaten_Ortsdetail_Referenzen, Nothing, "Ortsdetail-Referenzen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Toleranz.ToString, "Toleranz", eMenuConstants.cMenu_Stammdaten_Toleranz, Nothing, "Toleranz", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                         oclsControls.AddToolStripSeparator(oMenuStrip, "", Nothing)
 
                         ' Within this group only the locations entry carries an icon, hence
                         ' ImageAndText.
-                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Location.ToString, "Orte und Gebiete", eMenuConstants.Stammdaten_Location, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Globe_16x16), "Orte und Gebiete", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
+                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_OrteGebiete.ToString, "Orte und Gebiete", eMenuConstants.cMenu_Stammdaten_OrteGebiete, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Globe_16x16), "Orte und Gebiete", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
 
                         oclsControls.AddToolStripSeparator(oMenuStrip, "", Nothing)
 
-                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_ReferenzlistenEinträge.ToString, "Referenzlisteneinträge", eMenuConstants.Stammdaten_ReferenzlistenEinträge, Nothing, "Referenzlisteneinträge", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_CustomSQLStatements.ToString, "Benutzerdefinierte SQL-Statements", eMenuConstants.Stammdaten_CustomSQLStatements, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Statement_16x16), "Benutzerdefinierte SQL-Statements", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
-                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_Benutzerverwaltung.ToString, "Benutzerverwaltung", eMenuConstants.Stammdaten_Benutzerverwaltung, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.User), "", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
+                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Referenzlisteneintraege.ToString, "Referenzlisteneinträge", eMenuConstants.cMenu_Stammdaten_Referenzlisteneintraege, Nothing, "Referenzlisteneinträge", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_SQLStatements.ToString, "Benutzerdefinierte SQL-Statements", eMenuConstants.cMenu_Stammdaten_SQLStatements, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Statement_16x16), "Benutzerdefinierte SQL-Statements", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
+                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_Benutzerverwaltung.ToString, "Benutzerverwaltung", eMenuConstants.cMenu_Stammdaten_Benutzerverwaltung, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.User), "", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
 
                         oButtonDropdown.ContextMenuStrip = oMenuStrip
                     Case Else
                         ' This drop button is registered under Stammdaten_Weitere_BatBase, unlike
                         ' its NaturDistrikt counterpart.
-                        oButtonDropdown = Control_Create_KryptonDropButton(tlpPage, "cmd_Page_Stammdaten_" & CInt(eMenuConstants.Stammdaten_Weitere_BatBase).ToString, "Stammdaten BatBase", Nothing, eMenuConstants.Stammdaten_Weitere_BatBase, False)
+                        oButtonDropdown = Control_Create_KryptonDropButton(tlpPage, "cmd_Page_Stammdaten_" & CInt(eMenuConstants.cMenu_Stammdaten_WeitereStammdatenBatBase).ToString, "Stammdaten BatBase", Nothing, eMenuConstants.cMenu_Stammdaten_WeitereStammdatenBatBase, False)
                         oButtonDropdown.TabStop = False
 
                         oMenuStrip = New ContextMenuStrip
 
                         oMenuStrip.Name = "Mnu_WeitereStammdatenBatBase"
 
-                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_BatBase_Biotoptypen.ToString, "Biotoptypen", eMenuConstants.Stammdaten_BatBase_Biotoptypen, Nothing, "Biotoptypen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_BirdBases.ToString, "Beringungszentralen", eMenuConstants.Stammdaten_BirdBases, Nothing, "Beringungszentralen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
-                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Stammdaten_BirdBase_RingFarbe.ToString, "Ringfarben", eMenuConstants.Stammdaten_BirdBase_RingFarbe, Nothing, "Ringfarben", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_BatBase_Biotoptypen.ToString, "Biotoptypen", eMenuConstants.cMenu_Stammdaten_BatBase_Biotoptypen, Nothing, "Biotoptypen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_BirdBase_Zentralen.ToString, "Beringungszentralen", eMenuConstants.cMenu_Stammdaten_BirdBase_Zentralen, Nothing, "Beringungszentralen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                        oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Stammdaten_BirdBase_Ringfarbe.ToString, "Ringfarben", eMenuConstants.cMenu_Stammdaten_BirdBase_Ringfarbe, Nothing, "Ringfarben", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                         oButtonDropdown.ContextMenuStrip = oMenuStrip
 
-                        _KryptonDropButtons.Add(eMenuConstants.Stammdaten_Weitere_BatBase.ToString, oButtonDropdown)
+                        _KryptonDropButtons.Add(eMenuConstants.cMenu_Stammdaten_WeitereStammdatenBatBase.ToString, oButtonDropdown)
                 End Select
             Case eModule.Eingabe
 
@@ -474,7 +474,7 @@ Partial Public Class ShortcutBar
 
                 ' The final True argument is passed for every species-group drop button on this
                 ' page and on the group page. All other drop buttons in this method pass False.
-                oButtonDropdown = Control_Create_KryptonDropButton(tlpPage, "cmd_Page_Eingabe_" & CInt(eMenuConstants.Eingabe_Amphibien).ToString, "Amphibien/Reptilien", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.AmphibianReptile_16x16), eMenuConstants.Eingabe_Amphibien, True)
+                oButtonDropdown = Control_Create_KryptonDropButton(tlpPage, "cmd_Page_Eingabe_" & CInt(eMenuConstants.cMenu_Eingabe_Amphibien).ToString, "Amphibien/Reptilien", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.AmphibianReptile_16x16), eMenuConstants.cMenu_Eingabe_Amphibien, True)
                 oButtonDropdown.TabStop = False
                 ' The tooltip is built from the button text, so it follows the caption. The
                 ' shortcut itself is not bound here.
@@ -486,7 +486,7 @@ Partial Public Class ShortcutBar
 
                 ' The first entry uses the button's own menu constant, and the specific groups
                 ' follow after the separator.
-                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Eingabe_Amphibien.ToString, "Alle Amphibien/Reptilien", eMenuConstants.Eingabe_Amphibien, Nothing, "Alle Amphibien/Reptilien", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Eingabe_Amphibien.ToString, "Alle Amphibien/Reptilien", eMenuConstants.cMenu_Eingabe_Amphibien, Nothing, "Alle Amphibien/Reptilien", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                 oclsControls.AddToolStripSeparator(oMenuStrip, "", Nothing)
 
@@ -502,11 +502,11 @@ Partial Public Class ShortcutBar
                 ' Each species group has its own "Weitere Artengruppen" constant, from 1 for
                 ' amphibians/reptiles through 7 for fungi, so the seven entries stay
                 ' distinguishable.
-                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Eingabe_ArtengruppenWeitere1.ToString, "Weitere Artengruppen", eMenuConstants.Eingabe_ArtengruppenWeitere1, Nothing, "Weitere Artengruppen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Eingabe_Amphibien_Weitere_Gruppen.ToString, "Weitere Artengruppen", eMenuConstants.cMenu_Eingabe_Amphibien_Weitere_Gruppen, Nothing, "Weitere Artengruppen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                 oButtonDropdown.ContextMenuStrip = oMenuStrip
 
-                oButtonDropdown = Control_Create_KryptonDropButton(tlpPage, "cmd_Page_Eingabe_" & CInt(eMenuConstants.Eingabe_Fische).ToString, "Fische", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Fish), eMenuConstants.Eingabe_Fische, True)
+                oButtonDropdown = Control_Create_KryptonDropButton(tlpPage, "cmd_Page_Eingabe_" & CInt(eMenuConstants.cMenu_Eingabe_Fische).ToString, "Fische", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Fish), eMenuConstants.cMenu_Eingabe_Fische, True)
                 oButtonDropdown.TabStop = False
                 oToolTip.SetToolTip(oButtonDropdown, oButtonDropdown.Text & " (Strg+2)")
 
@@ -514,15 +514,15 @@ Partial Public Class ShortcutBar
 
                 oMenuStrip.Name = "Mnu_Eingabe_New_Fische"
 
-                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Eingabe_Fische.ToString, "Alle Fische", eMenuConstants.Eingabe_Fische, Nothing, "Alle Fische", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Eingabe_Fische.ToString, "Alle Fische", eMenuConstants.cMenu_Eingabe_Fische, Nothing, "Alle Fische", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                 oclsControls.AddToolStripSeparator(oMenuStrip, "", Nothing)
 
-                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Eingabe_ArtengruppenWeitere2.ToString, "Weitere Artengruppen", eMenuConstants.Eingabe_ArtengruppenWeitere2, Nothing, "Weitere Artengruppen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Eingabe_Fische_Weitere_Gruppen.ToString, "Weitere Artengruppen", eMenuConstants.cMenu_Eingabe_Fische_Weitere_Gruppen, Nothing, "Weitere Artengruppen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                 oButtonDropdown.ContextMenuStrip = oMenuStrip
 
-                oButtonDropdown = Control_Create_KryptonDropButton(tlpPage, "cmd_Page_Eingabe_" & CInt(eMenuConstants.Eingabe_Saeugetiere).ToString, "Säugetiere", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Mammals_16x16), eMenuConstants.Eingabe_Saeugetiere, True)
+                oButtonDropdown = Control_Create_KryptonDropButton(tlpPage, "cmd_Page_Eingabe_" & CInt(eMenuConstants.cMenu_Eingabe_Saeugetiere).ToString, "Säugetiere", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Mammals_16x16), eMenuConstants.cMenu_Eingabe_Saeugetiere, True)
                 oButtonDropdown.TabStop = False
                 oToolTip.SetToolTip(oButtonDropdown, oButtonDropdown.Text & " (Strg+3)")
 
@@ -530,7 +530,7 @@ Partial Public Class ShortcutBar
 
                 oMenuStrip.Name = "Mnu_Eingabe_New_Saeugetiere"
 
-                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Eingabe_Saeugetiere.ToString, "Alle Säugetiere", eMenuConstants.Eingabe_Saeugetiere, Nothing, "Alle Säugetiere", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Eingabe_Saeugetiere.ToString, "Alle Säugetiere", eMenuConstants.cMenu_Eingabe_Saeugetiere, Nothing, "Alle Säugetiere", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                 oclsControls.AddToolStripSeparator(oMenuStrip, "", Nothing)
 
@@ -538,11 +538,11 @@ Partial Public Class ShortcutBar
 
                 oclsControls.AddToolStripSeparator(oMenuStrip, "", Nothing)
 
-                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Eingabe_ArtengruppenWeitere3.ToString, "Weitere Artengruppen", eMenuConstants.Eingabe_ArtengruppenWeitere3, Nothing, "Weitere Artengruppen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Eingabe_Saeugetiere_Weitere_Gruppen.ToString, "Weitere Artengruppen", eMenuConstants.cMenu_Eingabe_Saeugetiere_Weitere_Gruppen, Nothing, "Weitere Artengruppen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                 oButtonDropdown.ContextMenuStrip = oMenuStrip
 
-                oButtonDropdown = Control_Create_KryptonDropButton(tlpPage, "cmd_Page_Eingabe_" & CInt(eMenuConstants.Eingabe_Voegel).ToString, "Vögel", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Birds_16x16), eMenuConstants.Eingabe_Voegel, True)
+                oButtonDropdown = Control_Create_KryptonDropButton(tlpPage, "cmd_Page_Eingabe_" & CInt(eMenuConstants.cMenu_Eingabe_Voegel).ToString, "Vögel", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Birds_16x16), eMenuConstants.cMenu_Eingabe_Voegel, True)
                 oButtonDropdown.TabStop = False
                 oToolTip.SetToolTip(oButtonDropdown, oButtonDropdown.Text & " (Strg+4)")
 
@@ -550,15 +550,15 @@ Partial Public Class ShortcutBar
 
                 oMenuStrip.Name = "Mnu_Eingabe_New_Voegel"
 
-                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Eingabe_Voegel.ToString, "Alle Vögel", eMenuConstants.Eingabe_Voegel, Nothing, "Alle Vögel", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Eingabe_Voegel.ToString, "Alle Vögel", eMenuConstants.cMenu_Eingabe_Voegel, Nothing, "Alle Vögel", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                 oclsControls.AddToolStripSeparator(oMenuStrip, "", Nothing)
 
-                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Eingabe_ArtengruppenWeitere4.ToString, "Weitere Artengruppen", eMenuConstants.Eingabe_ArtengruppenWeitere4, Nothing, "Weitere Artengruppen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Eingabe_Voegel_Weitere_Gruppen.ToString, "Weitere Artengruppen", eMenuConstants.cMenu_Eingabe_Voegel_Weitere_Gruppen, Nothing, "Weitere Artengruppen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                 oButtonDropdown.ContextMenuStrip = oMenuStrip
 
-                oButtonDropdown = Control_Create_KryptonDropButton(tlpPage, "cmd_Page_Eingabe_" & CInt(eMenuConstants.Eingabe_Wirbellose).ToString, "Wirbellose", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Invertebrate_16x16), eMenuConstants.Eingabe_Wirbellose, True)
+                oButtonDropdown = Control_Create_KryptonDropButton(tlpPage, "cmd_Page_Eingabe_" & CInt(eMenuConstants.cMenu_Eingabe_Wirbellose).ToString, "Wirbellose", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Invertebrate_16x16), eMenuConstants.cMenu_Eingabe_Wirbellose, True)
                 oButtonDropdown.TabStop = False
                 oToolTip.SetToolTip(oButtonDropdown, oButtonDropdown.Text & " (Strg+5)")
 
@@ -566,7 +566,7 @@ Partial Public Class ShortcutBar
 
                 oMenuStrip.Name = "Mnu_Eingabe_New_Wirbellose"
 
-                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Eingabe_Wirbellose.ToString, "Alle wirbellosen Arten", eMenuConstants.Eingabe_Wirbellose, Nothing, "Alle wirbellosen Arten", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Eingabe_Wirbellose.ToString, "Alle wirbellosen Arten", eMenuConstants.cMenu_Eingabe_Wirbellose, Nothing, "Alle wirbellosen Arten", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                 oclsControls.AddToolStripSeparator(oMenuStrip, "", Nothing)
 
@@ -578,11 +578,11 @@ Partial Public Class ShortcutBar
 
                 oclsControls.AddToolStripSeparator(oMenuStrip, "", Nothing)
 
-                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Eingabe_ArtengruppenWeitere5.ToString, "Weitere Artengruppen", eMenuConstants.Eingabe_ArtengruppenWeitere5, Nothing, "Weitere Artengruppen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Eingabe_Wirbellose_Weitere_Gruppen.ToString, "Weitere Artengruppen", eMenuConstants.cMenu_Eingabe_Wirbellose_Weitere_Gruppen, Nothing, "Weitere Artengruppen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                 oButtonDropdown.ContextMenuStrip = oMenuStrip
 
-                oButtonDropdown = Control_Create_KryptonDropButton(tlpPage, "cmd_Page_Eingabe_" & CInt(eMenuConstants.Eingabe_Pflanzen).ToString, "Pflanzen", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Plants_16x16), eMenuConstants.Eingabe_Pflanzen, True)
+                oButtonDropdown = Control_Create_KryptonDropButton(tlpPage, "cmd_Page_Eingabe_" & CInt(eMenuConstants.cMenu_Eingabe_Pflanzen).ToString, "Pflanzen", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Plants_16x16), eMenuConstants.cMenu_Eingabe_Pflanzen, True)
                 oButtonDropdown.TabStop = False
                 oToolTip.SetToolTip(oButtonDropdown, oButtonDropdown.Text & " (Strg+6)")
 
@@ -590,7 +590,7 @@ Partial Public Class ShortcutBar
 
                 oMenuStrip.Name = "Mnu_Eingabe_New_Pflanzen"
 
-                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Eingabe_Pflanzen.ToString, "Alle Pflanzen", eMenuConstants.Eingabe_Pflanzen, Nothing, "Alle Pflanzen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Eingabe_Pflanzen.ToString, "Alle Pflanzen", eMenuConstants.cMenu_Eingabe_Pflanzen, Nothing, "Alle Pflanzen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                 oclsControls.AddToolStripSeparator(oMenuStrip, "", Nothing)
 
@@ -600,11 +600,11 @@ Partial Public Class ShortcutBar
 
                 oclsControls.AddToolStripSeparator(oMenuStrip, "", Nothing)
 
-                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Eingabe_ArtengruppenWeitere6.ToString, "Weitere Artengruppen", eMenuConstants.Eingabe_ArtengruppenWeitere6, Nothing, "Weitere Artengruppen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Eingabe_Pflanzen_Weitere_Gruppen.ToString, "Weitere Artengruppen", eMenuConstants.cMenu_Eingabe_Pflanzen_Weitere_Gruppen, Nothing, "Weitere Artengruppen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                 oButtonDropdown.ContextMenuStrip = oMenuStrip
 
-                oButtonDropdown = Control_Create_KryptonDropButton(tlpPage, "cmd_Page_Eingabe_" & CInt(eMenuConstants.Eingabe_Pilze).ToString, "Pilze", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Fungi_16x16), eMenuConstants.Eingabe_Pilze, True)
+                oButtonDropdown = Control_Create_KryptonDropButton(tlpPage, "cmd_Page_Eingabe_" & CInt(eMenuConstants.cMenu_Eingabe_Pilze).ToString, "Pilze", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Fungi_16x16), eMenuConstants.cMenu_Eingabe_Pilze, True)
                 oButtonDropdown.TabStop = False
                 oToolTip.SetToolTip(oButtonDropdown, oButtonDropdown.Text & " (Strg+7)")
 
@@ -612,7 +612,7 @@ Partial Public Class ShortcutBar
 
                 oMenuStrip.Name = "Mnu_Eingabe_New_Pilze"
 
-                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Eingabe_Pilze.ToString, "Alle Pilze", eMenuConstants.Eingabe_Pilze, Nothing, "Alle Pilze", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Eingabe_Pilze.ToString, "Alle Pilze", eMenuConstants.cMenu_Eingabe_Pilze, Nothing, "Alle Pilze", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                 oclsControls.AddToolStripSeparator(oMenuStrip, "", Nothing)
 
@@ -621,7 +621,7 @@ Partial Public Class ShortcutBar
 
                 oclsControls.AddToolStripSeparator(oMenuStrip, "", Nothing)
 
-                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Eingabe_ArtengruppenWeitere7.ToString, "Weitere Artengruppen", eMenuConstants.Eingabe_ArtengruppenWeitere7, Nothing, "Weitere Artengruppen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Eingabe_Pilze_Weitere_Gruppen.ToString, "Weitere Artengruppen", eMenuConstants.cMenu_Eingabe_Pilze_Weitere_Gruppen, Nothing, "Weitere Artengruppen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                 oButtonDropdown.ContextMenuStrip = oMenuStrip
 
@@ -633,7 +633,7 @@ Partial Public Class ShortcutBar
                 tlpPage.RowCount = 9
 
                 ' The group-sighting button also uses the amphibian/reptile icon.
-                oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_Eingabe_" & CInt(eMenuConstants.Eingabe_GroupSighting).ToString, "Neue Gruppenbeobachtung", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.AmphibianReptile_16x16), eMenuConstants.Eingabe_GroupSighting)
+                oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_Eingabe_" & CInt(eMenuConstants.cmd_Page_Eingabe_NewGroup).ToString, "Neue Gruppenbeobachtung", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.AmphibianReptile_16x16), eMenuConstants.cmd_Page_Eingabe_NewGroup)
                 oButton.TabStop = False
                 ' Creates a new bold Font from the button's current font; all other buttons keep
                 ' their default font.
@@ -642,7 +642,7 @@ Partial Public Class ShortcutBar
                 ' Strg+8 continues the numbering after the seven species groups.
                 oToolTip.SetToolTip(oButton, oButton.Text & " (Strg+8)")
 
-                oButtonDropdown = Control_Create_KryptonDropButton(tlpPage, "cmd_Page_Eingabe_" & CInt(eMenuConstants.Eingabe_Amphibien).ToString, "Amphibien/Reptilien", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.AmphibianReptile_16x16), eMenuConstants.Eingabe_Amphibien, True)
+                oButtonDropdown = Control_Create_KryptonDropButton(tlpPage, "cmd_Page_Eingabe_" & CInt(eMenuConstants.cMenu_Eingabe_Amphibien).ToString, "Amphibien/Reptilien", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.AmphibianReptile_16x16), eMenuConstants.cMenu_Eingabe_Amphibien, True)
                 oButtonDropdown.TabStop = False
                 oToolTip.SetToolTip(oButtonDropdown, oButtonDropdown.Text & " (Strg+1)")
 
@@ -652,7 +652,7 @@ Partial Public Class ShortcutBar
                 ' pages' menus can be told apart by name even though their buttons cannot.
                 oMenuStrip.Name = "Mnu_Gruppe_New_Amphibien"
 
-                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Eingabe_Amphibien.ToString, "Alle Amphibien/Reptilien", eMenuConstants.Eingabe_Amphibien, Nothing, "Alle Amphibien/Reptilien", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Eingabe_Amphibien.ToString, "Alle Amphibien/Reptilien", eMenuConstants.cMenu_Eingabe_Amphibien, Nothing, "Alle Amphibien/Reptilien", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                 oclsControls.AddToolStripSeparator(oMenuStrip, "", Nothing)
 
@@ -661,11 +661,11 @@ Partial Public Class ShortcutBar
 
                 oclsControls.AddToolStripSeparator(oMenuStrip, "", Nothing)
 
-                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Eingabe_ArtengruppenWeitere1.ToString, "Weitere Artengruppen", eMenuConstants.Eingabe_ArtengruppenWeitere1, Nothing, "Weitere Artengruppen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Eingabe_Amphibien_Weitere_Gruppen.ToString, "Weitere Artengruppen", eMenuConstants.cMenu_Eingabe_Amphibien_Weitere_Gruppen, Nothing, "Weitere Artengruppen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                 oButtonDropdown.ContextMenuStrip = oMenuStrip
 
-                oButtonDropdown = Control_Create_KryptonDropButton(tlpPage, "cmd_Page_Eingabe_" & CInt(eMenuConstants.Eingabe_Fische).ToString, "Fische", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Fish), eMenuConstants.Eingabe_Fische, True)
+                oButtonDropdown = Control_Create_KryptonDropButton(tlpPage, "cmd_Page_Eingabe_" & CInt(eMenuConstants.cMenu_Eingabe_Fische).ToString, "Fische", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Fish), eMenuConstants.cMenu_Eingabe_Fische, True)
                 oButtonDropdown.TabStop = False
                 oToolTip.SetToolTip(oButtonDropdown, oButtonDropdown.Text & " (Strg+2)")
 
@@ -673,14 +673,14 @@ Partial Public Class ShortcutBar
 
                 oMenuStrip.Name = "Mnu_Gruppe_New_Fische"
 
-                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Eingabe_Fische.ToString, "Alle Fische", eMenuConstants.Eingabe_Fische, Nothing, "Alle Fische", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Eingabe_Fische.ToString, "Alle Fische", eMenuConstants.cMenu_Eingabe_Fische, Nothing, "Alle Fische", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                 oclsControls.AddToolStripSeparator(oMenuStrip, "", Nothing)
 
-                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Eingabe_ArtengruppenWeitere2.ToString, "Weitere Artengruppen", eMenuConstants.Eingabe_ArtengruppenWeitere2, Nothing, "Weitere Artengruppen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Eingabe_Fische_Weitere_Gruppen.ToString, "Weitere Artengruppen", eMenuConstants.cMenu_Eingabe_Fische_Weitere_Gruppen, Nothing, "Weitere Artengruppen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
                 oButtonDropdown.ContextMenuStrip = oMenuStrip
 
-                oButtonDropdown = Control_Create_KryptonDropButton(tlpPage, "cmd_Page_Eingabe_" & CInt(eMenuConstants.Eingabe_Saeugetiere).ToString, "Säugetiere", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Mammals_16x16), eMenuConstants.Eingabe_Saeugetiere, True)
+                oButtonDropdown = Control_Create_KryptonDropButton(tlpPage, "cmd_Page_Eingabe_" & CInt(eMenuConstants.cMenu_Eingabe_Saeugetiere).ToString, "Säugetiere", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Mammals_16x16), eMenuConstants.cMenu_Eingabe_Saeugetiere, True)
                 oButtonDropdown.TabStop = False
                 oToolTip.SetToolTip(oButtonDropdown, oButtonDropdown.Text & " (Strg+3)")
 
@@ -688,7 +688,7 @@ Partial Public Class ShortcutBar
 
                 oMenuStrip.Name = "Mnu_Gruppe_New_Saeugetiere"
 
-                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Eingabe_Saeugetiere.ToString, "Alle Säugetiere", eMenuConstants.Eingabe_Saeugetiere, Nothing, "Alle Säugetiere", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Eingabe_Saeugetiere.ToString, "Alle Säugetiere", eMenuConstants.cMenu_Eingabe_Saeugetiere, Nothing, "Alle Säugetiere", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                 oclsControls.AddToolStripSeparator(oMenuStrip, "", Nothing)
 
@@ -696,11 +696,11 @@ Partial Public Class ShortcutBar
 
                 oclsControls.AddToolStripSeparator(oMenuStrip, "", Nothing)
 
-                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Eingabe_ArtengruppenWeitere3.ToString, "Weitere Artengruppen", eMenuConstants.Eingabe_ArtengruppenWeitere3, Nothing, "Weitere Artengruppen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Eingabe_Saeugetiere_Weitere_Gruppen.ToString, "Weitere Artengruppen", eMenuConstants.cMenu_Eingabe_Saeugetiere_Weitere_Gruppen, Nothing, "Weitere Artengruppen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                 oButtonDropdown.ContextMenuStrip = oMenuStrip
 
-                oButtonDropdown = Control_Create_KryptonDropButton(tlpPage, "cmd_Page_Eingabe_" & CInt(eMenuConstants.Eingabe_Voegel).ToString, "Vögel", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Birds_16x16), eMenuConstants.Eingabe_Voegel, True)
+                oButtonDropdown = Control_Create_KryptonDropButton(tlpPage, "cmd_Page_Eingabe_" & CInt(eMenuConstants.cMenu_Eingabe_Voegel).ToString, "Vögel", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Birds_16x16), eMenuConstants.cMenu_Eingabe_Voegel, True)
                 oButtonDropdown.TabStop = False
                 oToolTip.SetToolTip(oButtonDropdown, oButtonDropdown.Text & " (Strg+4)")
 
@@ -708,15 +708,15 @@ Partial Public Class ShortcutBar
 
                 oMenuStrip.Name = "Mnu_Gruppe_New_Voegel"
 
-                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Eingabe_Voegel.ToString, "Alle Vögel", eMenuConstants.Eingabe_Voegel, Nothing, "Alle Vögel", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Eingabe_Voegel.ToString, "Alle Vögel", eMenuConstants.cMenu_Eingabe_Voegel, Nothing, "Alle Vögel", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                 oclsControls.AddToolStripSeparator(oMenuStrip, "", Nothing)
 
-                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Eingabe_ArtengruppenWeitere4.ToString, "Weitere Artengruppen", eMenuConstants.Eingabe_ArtengruppenWeitere4, Nothing, "Weitere Artengruppen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Eingabe_Voegel_Weitere_Gruppen.ToString, "Weitere Artengruppen", eMenuConstants.cMenu_Eingabe_Voegel_Weitere_Gruppen, Nothing, "Weitere Artengruppen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                 oButtonDropdown.ContextMenuStrip = oMenuStrip
 
-                oButtonDropdown = Control_Create_KryptonDropButton(tlpPage, "cmd_Page_Eingabe_" & CInt(eMenuConstants.Eingabe_Wirbellose).ToString, "Wirbellose", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Invertebrate_16x16), eMenuConstants.Eingabe_Wirbellose, True)
+                oButtonDropdown = Control_Create_KryptonDropButton(tlpPage, "cmd_Page_Eingabe_" & CInt(eMenuConstants.cMenu_Eingabe_Wirbellose).ToString, "Wirbellose", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Invertebrate_16x16), eMenuConstants.cMenu_Eingabe_Wirbellose, True)
                 oButtonDropdown.TabStop = False
                 oToolTip.SetToolTip(oButtonDropdown, oButtonDropdown.Text & " (Strg+5)")
 
@@ -724,7 +724,7 @@ Partial Public Class ShortcutBar
 
                 oMenuStrip.Name = "Mnu_Gruppe_New_Wirbellose"
 
-                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Eingabe_Wirbellose.ToString, "Alle wirbellosen Arten", eMenuConstants.Eingabe_Wirbellose, Nothing, "Alle wirbellosen Arten", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Eingabe_Wirbellose.ToString, "Alle wirbellosen Arten", eMenuConstants.cMenu_Eingabe_Wirbellose, Nothing, "Alle wirbellosen Arten", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                 oclsControls.AddToolStripSeparator(oMenuStrip, "", Nothing)
 
@@ -736,11 +736,11 @@ Partial Public Class ShortcutBar
 
                 oclsControls.AddToolStripSeparator(oMenuStrip, "", Nothing)
 
-                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Eingabe_ArtengruppenWeitere5.ToString, "Weitere Artengruppen", eMenuConstants.Eingabe_ArtengruppenWeitere5, Nothing, "Weitere Artengruppen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Eingabe_Wirbellose_Weitere_Gruppen.ToString, "Weitere Artengruppen", eMenuConstants.cMenu_Eingabe_Wirbellose_Weitere_Gruppen, Nothing, "Weitere Artengruppen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                 oButtonDropdown.ContextMenuStrip = oMenuStrip
 
-                oButtonDropdown = Control_Create_KryptonDropButton(tlpPage, "cmd_Page_Eingabe_" & CInt(eMenuConstants.Eingabe_Pflanzen).ToString, "Pflanzen", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Plants_16x16), eMenuConstants.Eingabe_Pflanzen, True)
+                oButtonDropdown = Control_Create_KryptonDropButton(tlpPage, "cmd_Page_Eingabe_" & CInt(eMenuConstants.cMenu_Eingabe_Pflanzen).ToString, "Pflanzen", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Plants_16x16), eMenuConstants.cMenu_Eingabe_Pflanzen, True)
                 oButtonDropdown.TabStop = False
                 oToolTip.SetToolTip(oButtonDropdown, oButtonDropdown.Text & " (Strg+6)")
 
@@ -748,7 +748,7 @@ Partial Public Class ShortcutBar
 
                 oMenuStrip.Name = "Mnu_Gruppe_New_Pflanzen"
 
-                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Eingabe_Pflanzen.ToString, "Alle Pflanzen", eMenuConstants.Eingabe_Pflanzen, Nothing, "Alle Pflanzen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Eingabe_Pflanzen.ToString, "Alle Pflanzen", eMenuConstants.cMenu_Eingabe_Pflanzen, Nothing, "Alle Pflanzen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                 oclsControls.AddToolStripSeparator(oMenuStrip, "", Nothing)
 
@@ -758,11 +758,11 @@ Partial Public Class ShortcutBar
 
                 oclsControls.AddToolStripSeparator(oMenuStrip, "", Nothing)
 
-                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Eingabe_ArtengruppenWeitere6.ToString, "Weitere Artengruppen", eMenuConstants.Eingabe_ArtengruppenWeitere6, Nothing, "Weitere Artengruppen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Eingabe_Pflanzen_Weitere_Gruppen.ToString, "Weitere Artengruppen", eMenuConstants.cMenu_Eingabe_Pflanzen_Weitere_Gruppen, Nothing, "Weitere Artengruppen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                 oButtonDropdown.ContextMenuStrip = oMenuStrip
 
-                oButtonDropdown = Control_Create_KryptonDropButton(tlpPage, "cmd_Page_Eingabe_" & CInt(eMenuConstants.Eingabe_Pilze).ToString, "Pilze", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Fungi_16x16), eMenuConstants.Eingabe_Pilze, True)
+                oButtonDropdown = Control_Create_KryptonDropButton(tlpPage, "cmd_Page_Eingabe_" & CInt(eMenuConstants.cMenu_Eingabe_Pilze).ToString, "Pilze", _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Fungi_16x16), eMenuConstants.cMenu_Eingabe_Pilze, True)
                 oButtonDropdown.TabStop = False
                 oToolTip.SetToolTip(oButtonDropdown, oButtonDropdown.Text & " (Strg+7)")
 
@@ -770,7 +770,7 @@ Partial Public Class ShortcutBar
 
                 oMenuStrip.Name = "Mnu_Gruppe_New_Pilze"
 
-                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Eingabe_Pilze.ToString, "Alle Pilze", eMenuConstants.Eingabe_Pilze, Nothing, "Alle Pilze", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Eingabe_Pilze.ToString, "Alle Pilze", eMenuConstants.cMenu_Eingabe_Pilze, Nothing, "Alle Pilze", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                 oclsControls.AddToolStripSeparator(oMenuStrip, "", Nothing)
 
@@ -779,7 +779,7 @@ Partial Public Class ShortcutBar
 
                 oclsControls.AddToolStripSeparator(oMenuStrip, "", Nothing)
 
-                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.Eingabe_ArtengruppenWeitere7.ToString, "Weitere Artengruppen", eMenuConstants.Eingabe_ArtengruppenWeitere7, Nothing, "Weitere Artengruppen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+                oclsControls.AddToolStripMenuItem(oMenuStrip, eMenuConstants.cMenu_Eingabe_Pilze_Weitere_Gruppen.ToString, "Weitere Artengruppen", eMenuConstants.cMenu_Eingabe_Pilze_Weitere_Gruppen, Nothing, "Weitere Artengruppen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
                 oButtonDropdown.ContextMenuStrip = oMenuStrip
 
@@ -790,18 +790,18 @@ Partial Public Class ShortcutBar
                 tlpPage.AutoScroll = False
                 tlpPage.CellBorderStyle = TableLayoutPanelCellBorderStyle.None
 
-                oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_Liste_" & CInt(eMenuConstants.Liste_LastEingab).ToString, "Zuletzt erfasste Beobachtungen", Nothing, eMenuConstants.Liste_LastEingab)
+                oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_Liste_" & CInt(eMenuConstants.cMenu_Liste_Filter_ZuletztErfasste).ToString, "Zuletzt erfasste Beobachtungen", Nothing, eMenuConstants.cMenu_Liste_Filter_ZuletztErfasste)
                 oButton.TabStop = False
                 oToolTip.SetToolTip(oButton, "Zeigt die zuletzt eingegebenen Beobachtungen an.")
 
-                oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_Liste_" & CInt(eMenuConstants.Liste_LastImport).ToString, "Zuletzt importierte Beobachtungen", Nothing, eMenuConstants.Liste_LastImport)
+                oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_Liste_" & CInt(eMenuConstants.cMenu_Liste_Filter_ZuletztImportierte).ToString, "Zuletzt importierte Beobachtungen", Nothing, eMenuConstants.cMenu_Liste_Filter_ZuletztImportierte)
                 oButton.TabStop = False
                 oToolTip.SetToolTip(oButton, "Zeigt die zuletzt importierten Beobachtungen an.")
 
                 ' This is a numeric comparison on the enum. Every app type declared with a larger
                 ' value than Artenerfassung gets the header and the extra buttons, so reordering
                 ' or renumbering eAppType changes which users see them.
-                If _App.Version.AppType > eAppType.Artenerfassung Then
+                If _App.Version.AppType > eAppType.Home Then
 
                     ' The header is given Panel, not tlpPage, as its parent argument.
                     oHeader = Control_Create_KryptonHeader(Panel, "cmd_Page_Liste_Header2", "Beobachtungen anzeigen", "cmd_Page_Liste_Header2", 75)
@@ -846,11 +846,11 @@ Partial Public Class ShortcutBar
                 tlpPage.AutoScroll = False
                 tlpPage.CellBorderStyle = TableLayoutPanelCellBorderStyle.None
 
-                oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_BatBase_" & CInt(eMenuConstants.BatBase_New_Ring).ToString, "Neue Beringung", Nothing, eMenuConstants.BatBase_New_Ring)
+                oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_BatBase_" & CInt(eMenuConstants.cMenu_BatBase_NeueBeringung).ToString, "Neue Beringung", Nothing, eMenuConstants.cMenu_BatBase_NeueBeringung)
                 oButton.TabStop = False
                 oToolTip.SetToolTip(oButton, "Erstellt eine neue Beringung.")
 
-                oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_BatBase_" & CInt(eMenuConstants.BatBase_New_Refound).ToString, "Neuer Wiederfund", Nothing, eMenuConstants.BatBase_New_Refound)
+                oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_BatBase_" & CInt(eMenuConstants.cMenu_BatBase_NeuerWiederfund).ToString, "Neuer Wiederfund", Nothing, eMenuConstants.cMenu_BatBase_NeuerWiederfund)
                 oButton.TabStop = False
                 oToolTip.SetToolTip(oButton, "Erstellt zur aktuellen Beringung einen neuen Wiederfund.")
 
@@ -873,23 +873,23 @@ Partial Public Class ShortcutBar
                 tlpPage.AutoScroll = False
                 tlpPage.CellBorderStyle = TableLayoutPanelCellBorderStyle.None
 
-                oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_BirdBase_" & CInt(eMenuConstants.BirdBase_New_Ring).ToString, "Neue Beringung", Nothing, eMenuConstants.BirdBase_New_Ring)
+                oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_BirdBase_" & CInt(eMenuConstants.cMenu_BirdBase_NeueBeringung_Home).ToString, "Neue Beringung", Nothing, eMenuConstants.cMenu_BirdBase_NeueBeringung_Home)
                 oButton.TabStop = False
                 ' F3, F7, F4 and F8 appear only in these tooltips; no key is bound in this method.
                 oToolTip.SetToolTip(oButton, "Legt eine neue Beringung an (F3).")
 
-                oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_BirdBase_" & CInt(eMenuConstants.BirdBase_New_Ring_ShowOthers).ToString, "Neue Beringung (Ausland)", Nothing, eMenuConstants.BirdBase_New_Ring_ShowOthers)
+                oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_BirdBase_" & CInt(eMenuConstants.cMenu_BirdBase_NeueBeringung_NotHome).ToString, "Neue Beringung (Ausland)", Nothing, eMenuConstants.cMenu_BirdBase_NeueBeringung_NotHome)
                 oButton.TabStop = False
                 oToolTip.SetToolTip(oButton, "Legt eine neue Beringung (Ausland) an (F7).")
                 ' Hidden rather than omitted when the user lacks AllowEditBirdBaseOrte, so the
                 ' button still exists and keeps its place among the page's controls.
                 oButton.Visible = _App.UserRights.AllowEditBirdBaseOrte
 
-                oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_BirdBase_" & CInt(eMenuConstants.BirdBase_New_Refound).ToString, "Neuer Wiederfund", Nothing, eMenuConstants.BirdBase_New_Refound)
+                oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_BirdBase_" & CInt(eMenuConstants.cMenu_BirdBase_NeuerWiederfund_Home).ToString, "Neuer Wiederfund", Nothing, eMenuConstants.cMenu_BirdBase_NeuerWiederfund_Home)
                 oButton.TabStop = False
                 oToolTip.SetToolTip(oButton, "Legt einen neuen Wiederfund an (F4).")
 
-                oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_BirdBase_" & CInt(eMenuConstants.BirdBase_New_Refound_ShowOthers).ToString, "Neuer Wiederfund (Ausland)", Nothing, eMenuConstants.BirdBase_New_Refound_ShowOthers)
+                oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_BirdBase_" & CInt(eMenuConstants.cMenu_BirdBase_NeuerWiederfund_NotHome).ToString, "Neuer Wiederfund (Ausland)", Nothing, eMenuConstants.cMenu_BirdBase_NeuerWiederfund_NotHome)
                 oButton.TabStop = False
                 oToolTip.SetToolTip(oButton, "Legt einen neuen Wiederfund (Ausland) an (F8).")
                 oButton.Visible = _App.UserRights.AllowEditBirdBaseOrte
@@ -902,28 +902,28 @@ Partial Public Class ShortcutBar
                 tlpPage.AutoScroll = False
                 tlpPage.CellBorderStyle = TableLayoutPanelCellBorderStyle.None
 
-                oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_Erweiterungen_" & CInt(eMenuConstants.Erweiterungen_Biber).ToString, "Biber", Nothing, eMenuConstants.Erweiterungen_Biber)
+                oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_Erweiterungen_" & CInt(eMenuConstants.cMenu_Erweiterungen_Biber).ToString, "Biber", Nothing, eMenuConstants.cMenu_Erweiterungen_Biber)
                 oButton.TabStop = False
 
-                oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_Erweiterungen_" & CInt(eMenuConstants.Erweiterungen_Fischartenkartierung).ToString, "Fischartenkataster", Nothing, eMenuConstants.Erweiterungen_Fischartenkartierung)
+                oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_Erweiterungen_" & CInt(eMenuConstants.cMenu_Erweiterungen_Fische).ToString, "Fischartenkataster", Nothing, eMenuConstants.cMenu_Erweiterungen_Fische)
                 oButton.TabStop = False
 
-                oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_Erweiterungen_" & CInt(eMenuConstants.Erweiterungen_Fischotter).ToString, "Fischotter", Nothing, eMenuConstants.Erweiterungen_Fischotter)
+                oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_Erweiterungen_" & CInt(eMenuConstants.cMenu_Erweiterungen_Fischotter).ToString, "Fischotter", Nothing, eMenuConstants.cMenu_Erweiterungen_Fischotter)
                 oButton.TabStop = False
 
-                oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_Erweiterungen_" & CInt(eMenuConstants.Erweiterungen_Fledermaus).ToString, "Fledermäuse", Nothing, eMenuConstants.Erweiterungen_Fledermaus)
+                oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_Erweiterungen_" & CInt(eMenuConstants.cMenu_Erweiterungen_Fledermaeuse).ToString, "Fledermäuse", Nothing, eMenuConstants.cMenu_Erweiterungen_Fledermaeuse)
                 oButton.TabStop = False
 
-                oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_Erweiterungen_" & CInt(eMenuConstants.Erweiterungen_Gewoelle).ToString, "Gewölle", Nothing, eMenuConstants.Erweiterungen_Gewoelle)
+                oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_Erweiterungen_" & CInt(eMenuConstants.cMenu_Erweiterungen_Gewoelle).ToString, "Gewölle", Nothing, eMenuConstants.cMenu_Erweiterungen_Gewoelle)
                 oButton.TabStop = False
 
-                oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_Erweiterungen_" & CInt(eMenuConstants.Erweiterungen_Grossvoegel).ToString, "Großvögel", Nothing, eMenuConstants.Erweiterungen_Grossvoegel)
+                oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_Erweiterungen_" & CInt(eMenuConstants.cMenu_Erweiterungen_Grossvoegel).ToString, "Großvögel", Nothing, eMenuConstants.cMenu_Erweiterungen_Grossvoegel)
                 oButton.TabStop = False
 
-                oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_Erweiterungen_" & CInt(eMenuConstants.Erweiterungen_Haselmaus).ToString, "Haselmäuse", Nothing, eMenuConstants.Erweiterungen_Haselmaus)
+                oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_Erweiterungen_" & CInt(eMenuConstants.cMenu_Erweiterungen_Haselmaeuse).ToString, "Haselmäuse", Nothing, eMenuConstants.cMenu_Erweiterungen_Haselmaeuse)
                 oButton.TabStop = False
 
-                oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_Erweiterungen_" & CInt(eMenuConstants.Erweiterungen_AlleBeobachtungen).ToString, "Alle Beobachtungen", Nothing, eMenuConstants.Erweiterungen_AlleBeobachtungen)
+                oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_Erweiterungen_" & CInt(eMenuConstants.cMenu_Erweiterungen_AlleArten).ToString, "Alle Beobachtungen", Nothing, eMenuConstants.cMenu_Erweiterungen_AlleArten)
                 oButton.TabStop = False
 
             Case eModule.MonitoringWolf
@@ -932,7 +932,7 @@ Partial Public Class ShortcutBar
                 tlpPage.CellBorderStyle = TableLayoutPanelCellBorderStyle.None
 
                 ' No menu is attached to this drop button in this method.
-                oButtonDropdown = Control_Create_KryptonDropButton(tlpPage, "cmd_Page_MonitoringWolf_" & CInt(eMenuConstants.MonitoringWolf_Neu).ToString, "Neue Beobachtung", Nothing, eMenuConstants.MonitoringWolf_Neu, False)
+                oButtonDropdown = Control_Create_KryptonDropButton(tlpPage, "cmd_Page_MonitoringWolf_" & CInt(eMenuConstants.cMenu_MonitoringWolf_AddBeobachtung).ToString, "Neue Beobachtung", Nothing, eMenuConstants.cMenu_MonitoringWolf_AddBeobachtung, False)
                 oButtonDropdown.TabStop = False
 
             Case eModule.Fischkataster
@@ -941,7 +941,7 @@ Partial Public Class ShortcutBar
                 tlpPage.AutoScroll = False
                 tlpPage.CellBorderStyle = TableLayoutPanelCellBorderStyle.None
 
-                oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_Fischkataster_" & CInt(eMenuConstants.Fischkataster_Neu).ToString, "Neues Fangprotokoll", Nothing, eMenuConstants.Fischkataster_Neu)
+                oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_Fischkataster_" & CInt(eMenuConstants.cMenu_Fischkataster_Add_New).ToString, "Neues Fangprotokoll", Nothing, eMenuConstants.cMenu_Fischkataster_Add_New)
                 oButton.TabStop = False
                 oToolTip.SetToolTip(oButton, "Legt ein neues Fangprotokoll an.")
 
@@ -951,7 +951,7 @@ Partial Public Class ShortcutBar
                 tlpPage.AutoScroll = False
                 tlpPage.CellBorderStyle = TableLayoutPanelCellBorderStyle.None
 
-                oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_Auswertung_" & CInt(eMenuConstants.Auswertung_Save_Print).ToString, "Auswertung speichern", Nothing, eMenuConstants.Auswertung_Save_Print)
+                oButton = Control_Create_KryptonButton(tlpPage, "cmd_Page_Auswertung_" & CInt(eMenuConstants.cMenu_Auswertung_Speichern).ToString, "Auswertung speichern", Nothing, eMenuConstants.cMenu_Auswertung_Speichern)
                 oButton.TabStop = False
 
         End Select

@@ -6,8 +6,6 @@ Partial Public Class ShortcutBar
 
 #Region "   Declarations"
 
-    Public Const cBrowserLink_MultiBaseCS As String = "https://www.product.example"
-    Public Const cBrowserLink_Cloud As String = "https://cloud.product.example"
 
     Public Const cBrowserLink_Artensteckbrief As String = "https://www.artensteckbrief.de/"
     Public Const cBrowserLink_BeringungszentraleHiddensee As String = "https://www.Beringungszentrale-Hiddensee.de/"
@@ -147,19 +145,19 @@ Partial Public Class ShortcutBar
 
         Select Case ID_Kategorie
             Case 1
-                sName = "cmd_Page_Eingabe_" & eMenuConstants.Eingabe_Amphibien
+                sName = "cmd_Page_Eingabe_" & eMenuConstants.cMenu_Eingabe_Amphibien
             Case 2
-                sName = "cmd_Page_Eingabe_" & eMenuConstants.Eingabe_Fische
+                sName = "cmd_Page_Eingabe_" & eMenuConstants.cMenu_Eingabe_Fische
             Case 3
-                sName = "cmd_Page_Eingabe_" & eMenuConstants.Eingabe_Saugetiere
+                sName = "cmd_Page_Eingabe_" & eMenuConstants.cMenu_Eingabe_Saeugetiere
             Case 4
-                sName = "cmd_Page_Eingabe_" & eMenuConstants.Eingabe_Vogel
+                sName = "cmd_Page_Eingabe_" & eMenuConstants.cMenu_Eingabe_Voegel
             Case 5
-                sName = "cmd_Page_Eingabe_" & eMenuConstants.Eingabe_Wirbellose
+                sName = "cmd_Page_Eingabe_" & eMenuConstants.cMenu_Eingabe_Wirbellose
             Case 6
-                sName = "cmd_Page_Eingabe_" & eMenuConstants.Eingabe_Pflanzen
+                sName = "cmd_Page_Eingabe_" & eMenuConstants.cMenu_Eingabe_Pflanzen
             Case 7
-                sName = "cmd_Page_Eingabe_" & eMenuConstants.Eingabe_Pilze
+                sName = "cmd_Page_Eingabe_" & eMenuConstants.cMenu_Eingabe_Pilze
         End Select
 
         ' Only Eingabe and Gruppenansicht have panels searched here. Any other module is treated
@@ -262,19 +260,19 @@ Partial Public Class ShortcutBar
             Select Case _Artengruppe.ID_Kategorie
 
                 Case 1
-                    Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & eMenuConstants.Eingabe_Amphibien, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Language_Tier_Grp, _Artengruppe.ID_Artengruppe, clsEnums.eSprache.Deutsch), 17000 + _Artengruppe.ID_Artengruppe)
+                    Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & eMenuConstants.cMenu_Eingabe_Amphibien, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Artengruppen, _Artengruppe.ID_Artengruppe, clsEnums.eSprache.German), 17000 + _Artengruppe.ID_Artengruppe)
                 Case 2
-                    Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & eMenuConstants.Eingabe_Fische, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Language_Tier_Grp, _Artengruppe.ID_Artengruppe, clsEnums.eSprache.Deutsch), 17000 + _Artengruppe.ID_Artengruppe)
+                    Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & eMenuConstants.cMenu_Eingabe_Fische, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Artengruppen, _Artengruppe.ID_Artengruppe, clsEnums.eSprache.German), 17000 + _Artengruppe.ID_Artengruppe)
                 Case 3
-                    Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & eMenuConstants.Eingabe_Saugetiere, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Language_Tier_Grp, _Artengruppe.ID_Artengruppe, clsEnums.eSprache.Deutsch), 17000 + _Artengruppe.ID_Artengruppe)
+                    Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & eMenuConstants.cMenu_Eingabe_Saeugetiere, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Artengruppen, _Artengruppe.ID_Artengruppe, clsEnums.eSprache.German), 17000 + _Artengruppe.ID_Artengruppe)
                 Case 4
-                    Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & eMenuConstants.Eingabe_Vogel, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Language_Tier_Grp, _Artengruppe.ID_Artengruppe, clsEnums.eSprache.Deutsch), 17000 + _Artengruppe.ID_Artengruppe)
+                    Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & eMenuConstants.cMenu_Eingabe_Voegel, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Artengruppen, _Artengruppe.ID_Artengruppe, clsEnums.eSprache.German), 17000 + _Artengruppe.ID_Artengruppe)
                 Case 5
-                    Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & eMenuConstants.Eingabe_Wirbellose, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Language_Tier_Grp, _Artengruppe.ID_Artengruppe, clsEnums.eSprache.Deutsch), 17000 + _Artengruppe.ID_Artengruppe)
+                    Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & eMenuConstants.cMenu_Eingabe_Wirbellose, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Artengruppen, _Artengruppe.ID_Artengruppe, clsEnums.eSprache.German), 17000 + _Artengruppe.ID_Artengruppe)
                 Case 6
-                    Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & eMenuConstants.Eingabe_Pflanzen, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Language_Tier_Grp, _Artengruppe.ID_Artengruppe, clsEnums.eSprache.Deutsch), 17000 + _Artengruppe.ID_Artengruppe)
+                    Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & eMenuConstants.cMenu_Eingabe_Pflanzen, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Artengruppen, _Artengruppe.ID_Artengruppe, clsEnums.eSprache.German), 17000 + _Artengruppe.ID_Artengruppe)
                 Case 7
-                    Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & eMenuConstants.Eingabe_Pilze, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Language_Tier_Grp, _Artengruppe.ID_Artengruppe, clsEnums.eSprache.Deutsch), 17000 + _Artengruppe.ID_Artengruppe)
+                    Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & eMenuConstants.cMenu_Eingabe_Pilze, _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Artengruppen, _Artengruppe.ID_Artengruppe, clsEnums.eSprache.German), 17000 + _Artengruppe.ID_Artengruppe)
             End Select
 
             ' The third argument is 0 because this is an ordinary group, not a special one.
@@ -294,19 +292,19 @@ Partial Public Class ShortcutBar
             Select Case _SpezielleArtengruppe.ID_Kategorie
 
                 Case 1
-                    Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & eMenuConstants.Eingabe_Amphibien, _SpezielleArtengruppe.Artengruppe, 19000 + _SpezielleArtengruppe.ID_Artengruppe)
+                    Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & eMenuConstants.cMenu_Eingabe_Amphibien, _SpezielleArtengruppe.Artengruppe, 19000 + _SpezielleArtengruppe.ID_Artengruppe)
                 Case 2
-                    Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & eMenuConstants.Eingabe_Fische, _SpezielleArtengruppe.Artengruppe, 19000 + _SpezielleArtengruppe.ID_Artengruppe)
+                    Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & eMenuConstants.cMenu_Eingabe_Fische, _SpezielleArtengruppe.Artengruppe, 19000 + _SpezielleArtengruppe.ID_Artengruppe)
                 Case 3
-                    Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & eMenuConstants.Eingabe_Saugetiere, _SpezielleArtengruppe.Artengruppe, 19000 + _SpezielleArtengruppe.ID_Artengruppe)
+                    Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & eMenuConstants.cMenu_Eingabe_Saeugetiere, _SpezielleArtengruppe.Artengruppe, 19000 + _SpezielleArtengruppe.ID_Artengruppe)
                 Case 4
-                    Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & eMenuConstants.Eingabe_Vogel, _SpezielleArtengruppe.Artengruppe, 19000 + _SpezielleArtengruppe.ID_Artengruppe)
+                    Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & eMenuConstants.cMenu_Eingabe_Voegel, _SpezielleArtengruppe.Artengruppe, 19000 + _SpezielleArtengruppe.ID_Artengruppe)
                 Case 5
-                    Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & eMenuConstants.Eingabe_Wirbellose, _SpezielleArtengruppe.Artengruppe, 19000 + _SpezielleArtengruppe.ID_Artengruppe)
+                    Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & eMenuConstants.cMenu_Eingabe_Wirbellose, _SpezielleArtengruppe.Artengruppe, 19000 + _SpezielleArtengruppe.ID_Artengruppe)
                 Case 6
-                    Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & eMenuConstants.Eingabe_Pflanzen, _SpezielleArtengruppe.Artengruppe, 19000 + _SpezielleArtengruppe.ID_Artengruppe)
+                    Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & eMenuConstants.cMenu_Eingabe_Pflanzen, _SpezielleArtengruppe.Artengruppe, 19000 + _SpezielleArtengruppe.ID_Artengruppe)
                 Case 7
-                    Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & eMenuConstants.Eingabe_Pilze, _SpezielleArtengruppe.Artengruppe, 19000 + _SpezielleArtengruppe.ID_Artengruppe)
+                    Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & eMenuConstants.cMenu_Eingabe_Pilze, _SpezielleArtengruppe.Artengruppe, 19000 + _SpezielleArtengruppe.ID_Artengruppe)
             End Select
 
             ' The group ID goes in the third argument here, while the second stays 0. The handler
@@ -323,22 +321,22 @@ Partial Public Class ShortcutBar
 
             ' These two links are resolved through GetBrowserLink. The others use the fixed
             ' constants declared above.
-            Case eMenuConstants.LinkMultiBase
+            Case eMenuConstants.cMenu_Page_Browser_HerzlichWillkommen
                 RaiseEvent NavigateURL(GetBrowserLink(nGruppe))
 
-            Case eMenuConstants.LinkMultiBaseWebseite
+            Case eMenuConstants.cMenu_Page_Browser_MultiBaseCS
                 RaiseEvent NavigateURL(cBrowserLink_MultiBaseCS)
 
-            Case eMenuConstants.LinkMultiBaseCloud
+            Case eMenuConstants.cMenu_Page_Browser_Cloud
                 RaiseEvent NavigateURL(cBrowserLink_Cloud)
 
-            Case eMenuConstants.LinkArtensteckbrief
+            Case eMenuConstants.cMenu_Page_Browser_Artensteckbrief
                 RaiseEvent NavigateURL(cBrowserLink_Artensteckbrief)
 
-            Case eMenuConstants.LinkKartierhandbuch
+            Case eMenuConstants.cMenu_Page_Browser_OnlineHilfe
                 RaiseEvent NavigateURL(GetBrowserLink(nGruppe))
 
-            Case eMenuConstants.LinkBeringungszentraleHiddensee
+            Case eMenuConstants.cMenu_Page_Browser_BeringungszentraleHiddensee
                 RaiseEvent NavigateURL(cBrowserLink_BeringungszentraleHiddensee)
 
             ' The host creates the group. This control only signals the request.
@@ -347,48 +345,48 @@ Partial Public Class ShortcutBar
 
             ' A category click resets the entry button to the plain category caption and tag,
             ' undoing any group shown on it, and then opens entry with no group preselected.
-            Case eMenuConstants.Eingabe_Amphibien
-                Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & eMenuConstants.Eingabe_Amphibien, "Amphibien/Reptilien", eMenuConstants.Eingabe_Amphibien)
-                RaiseEvent EingabeAddNew(eKategorie.Amphibien, 0, 0)
+            Case eMenuConstants.cMenu_Eingabe_Amphibien
+                Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & eMenuConstants.cMenu_Eingabe_Amphibien, "Amphibien/Reptilien", eMenuConstants.cMenu_Eingabe_Amphibien)
+                RaiseEvent EingabeAddNew(eKategorie.Amphibien_Reptilien, 0, 0)
 
-            Case eMenuConstants.Eingabe_Fische
-                Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & eMenuConstants.Eingabe_Fische, "Fische", eMenuConstants.Eingabe_Fische)
+            Case eMenuConstants.cMenu_Eingabe_Fische
+                Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & eMenuConstants.cMenu_Eingabe_Fische, "Fische", eMenuConstants.cMenu_Eingabe_Fische)
                 RaiseEvent EingabeAddNew(eKategorie.Fische, 0, 0)
 
-            Case eMenuConstants.Eingabe_Pflanzen
-                Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & eMenuConstants.Eingabe_Pflanzen, "Pflanzen", eMenuConstants.Eingabe_Pflanzen)
+            Case eMenuConstants.cMenu_Eingabe_Pflanzen
+                Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & eMenuConstants.cMenu_Eingabe_Pflanzen, "Pflanzen", eMenuConstants.cMenu_Eingabe_Pflanzen)
                 RaiseEvent EingabeAddNew(eKategorie.Pflanzen, 0, 0)
 
-            Case eMenuConstants.Eingabe_Pilze
-                Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & eMenuConstants.Eingabe_Pilze, "Pilze", eMenuConstants.Eingabe_Pilze)
+            Case eMenuConstants.cMenu_Eingabe_Pilze
+                Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & eMenuConstants.cMenu_Eingabe_Pilze, "Pilze", eMenuConstants.cMenu_Eingabe_Pilze)
                 RaiseEvent EingabeAddNew(eKategorie.Pilze, 0, 0)
 
-            Case eMenuConstants.Eingabe_Saugetiere
-                Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & eMenuConstants.Eingabe_Saugetiere, "Säugetiere", eMenuConstants.Eingabe_Saugetiere)
-                RaiseEvent EingabeAddNew(eKategorie.Saugetiere, 0, 0)
+            Case eMenuConstants.cMenu_Eingabe_Saeugetiere
+                Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & eMenuConstants.cMenu_Eingabe_Saeugetiere, "Säugetiere", eMenuConstants.cMenu_Eingabe_Saeugetiere)
+                RaiseEvent EingabeAddNew(eKategorie.Saeugetiere, 0, 0)
 
             ' The menu constant is Vogel while the category enum member is Vogeln.
-            Case eMenuConstants.Eingabe_Vogel
-                Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & eMenuConstants.Eingabe_Vogel, "Vögel", eMenuConstants.Eingabe_Vogel)
-                RaiseEvent EingabeAddNew(eKategorie.Vogeln, 0, 0)
+            Case eMenuConstants.cMenu_Eingabe_Voegel
+                Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & eMenuConstants.cMenu_Eingabe_Voegel, "Vögel", eMenuConstants.cMenu_Eingabe_Voegel)
+                RaiseEvent EingabeAddNew(eKategorie.Voegel, 0, 0)
 
-            Case eMenuConstants.Eingabe_Wirbellose
-                Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & eMenuConstants.Eingabe_Wirbellose, "Wirbellose", eMenuConstants.Eingabe_Wirbellose)
+            Case eMenuConstants.cMenu_Eingabe_Wirbellose
+                Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & eMenuConstants.cMenu_Eingabe_Wirbellose, "Wirbellose", eMenuConstants.cMenu_Eingabe_Wirbellose)
                 RaiseEvent EingabeAddNew(eKategorie.Wirbellose, 0, 0)
 
             ' Group-view entries start a search in the chosen category instead of raising
             ' EingabeAddNew.
             Case eMenuConstants.Gruppenansicht_Amphibien
-                Eingabe_SearchArtengruppe(eKategorie.Amphibien)
+                Eingabe_SearchArtengruppe(eKategorie.Amphibien_Reptilien)
 
             Case eMenuConstants.Gruppenansicht_Fische
                 Eingabe_SearchArtengruppe(eKategorie.Fische)
 
             Case eMenuConstants.Gruppenansicht_Saugetiere
-                Eingabe_SearchArtengruppe(eKategorie.Saugetiere)
+                Eingabe_SearchArtengruppe(eKategorie.Saeugetiere)
 
             Case eMenuConstants.Gruppenansicht_Vogel
-                Eingabe_SearchArtengruppe(eKategorie.Vogeln)
+                Eingabe_SearchArtengruppe(eKategorie.Voegel)
 
             Case eMenuConstants.Gruppenansicht_Pflanzen
                 Eingabe_SearchArtengruppe(eKategorie.Pflanzen)

@@ -17,12 +17,6 @@ Partial Public Class ShortcutBar
 
 #Region "Browserlinks"
 
-    Public Const cBrowserLink_MultiBaseCS As String = "https://www.fieldrecords.example"
-    Public Const cBrowserLink_Cloud As String = "https://cloud.fieldrecords.example"
-    Public Const cBrowserLink_Artensteckbrief As String = "https://www.species-profiles.example/"
-    Public Const cBrowserLink_OnlineHilfeProfessional As String = "https://help.fieldrecords.example/professional/"
-    Public Const cBrowserLink_OnlineHilfeHome As String = "https://help.fieldrecords.example/home/"
-    Public Const cBrowserLink_OnlineHilfeBirdBase As String = "https://help.fieldrecords.example/birdbase/"
 
 #End Region
 
@@ -42,8 +36,8 @@ Partial Public Class ShortcutBar
         Dim Ziel As String = ""
         ' The query runs before any dialog is created. If no table comes back, nothing is shown
         ' and no button changes.
-        DT = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.SpeziesGruppen, False, ID_Kategorie, eAddInType.None, "", "")
-        IndexColumn = _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.SpeziesGruppen)
+        DT = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.ArtengruppenSuche, False, ID_Kategorie, eAddInType.Unbekannt, "", "")
+        IndexColumn = _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.ArtengruppenSuche)
         If DT Is Nothing Then Exit Sub
         Dim F As New frmListSearch("", "")
         Me.Application.NetObjects.Functions.SetStyle_ListSearch(F, Me.Application)
@@ -68,25 +62,25 @@ Partial Public Class ShortcutBar
         ' ID_Gruppe is checked before ID_SpezielleGruppe. A row with a positive group ID never
         ' reaches the special-group branch below.
         Ziel = F.SelectedValue("ID_Gruppe")
-        If IsNumber(Ziel) Then
+        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Ziel) Then
             If CInt(Ziel) > 0 Then
                 Select Case ID_Kategorie
                     Case eKategorie.Voegel
                         ' The new tag encodes the group as 17000 + ID_Gruppe. For example, group
                         ' 12 becomes tag 17012, which Menu_Get_Artengruppe maps back to 12.
-                        Call Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & CStr(eApplicationPage.Voegel_Artsteckbrief), _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Artengruppe, CInt(Ziel), eSprache.Deutsch), 17000 + CInt(Ziel))
-                    Case eKategorie.Fledermause
-                        Call Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & CStr(eApplicationPage.Fledermause_Artsteckbrief), _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Artengruppe, CInt(Ziel), eSprache.Deutsch), 17000 + CInt(Ziel))
-                    Case eKategorie.Libellen
-                        Call Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & CStr(eApplicationPage.Libellen_Artsteckbrief), _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Artengruppe, CInt(Ziel), eSprache.Deutsch), 17000 + CInt(Ziel))
+                        Call Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & CStr(eApplicationPage.Voegel_Artsteckbrief), _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Artengruppen, CInt(Ziel), eSprache.German), 17000 + CInt(Ziel))
+                    Case eKategorie.Saeugetiere
+                        Call Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & CStr(eApplicationPage.Fledermause_Artsteckbrief), _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Artengruppen, CInt(Ziel), eSprache.German), 17000 + CInt(Ziel))
+                    Case eKategorie.Wirbellose
+                        Call Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & CStr(eApplicationPage.Libellen_Artsteckbrief), _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Artengruppen, CInt(Ziel), eSprache.German), 17000 + CInt(Ziel))
                     Case eKategorie.Pflanzen
-                        Call Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & CStr(eApplicationPage.Pflanzen_Artsteckbrief), _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Artengruppe, CInt(Ziel), eSprache.Deutsch), 17000 + CInt(Ziel))
-                    Case eKategorie.Kaefer
-                        Call Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & CStr(eApplicationPage.Kaefer_Artsteckbrief), _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Artengruppe, CInt(Ziel), eSprache.Deutsch), 17000 + CInt(Ziel))
-                    Case eKategorie.Huftiere
-                        Call Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & CStr(eApplicationPage.Huftier_Artsteckbrief), _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Artengruppe, CInt(Ziel), eSprache.Deutsch), 17000 + CInt(Ziel))
-                    Case eKategorie.Sonstige
-                        Call Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & CStr(eApplicationPage.Sonstige_Artsteckbrief), _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Artengruppe, CInt(Ziel), eSprache.Deutsch), 17000 + CInt(Ziel))
+                        Call Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & CStr(eApplicationPage.Pflanzen_Artsteckbrief), _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Artengruppen, CInt(Ziel), eSprache.German), 17000 + CInt(Ziel))
+                    Case eKategorie.Wirbellose
+                        Call Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & CStr(eApplicationPage.Kaefer_Artsteckbrief), _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Artengruppen, CInt(Ziel), eSprache.German), 17000 + CInt(Ziel))
+                    Case eKategorie.Saeugetiere
+                        Call Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & CStr(eApplicationPage.Huftier_Artsteckbrief), _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Artengruppen, CInt(Ziel), eSprache.German), 17000 + CInt(Ziel))
+                    Case eKategorie.Alle
+                        Call Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & CStr(eApplicationPage.Sonstige_Artsteckbrief), _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Artengruppen, CInt(Ziel), eSprache.German), 17000 + CInt(Ziel))
                 End Select
                 ' Exactly one of the two IDs passed is nonzero. Here the group ID is set and the
                 ' special-group ID is 0.
@@ -97,7 +91,7 @@ Partial Public Class ShortcutBar
         ' This is reached only when ID_Gruppe is not a positive number. A non-numeric or
         ' non-positive special-group ID then ends without an event.
         Ziel = F.SelectedValue("ID_SpezielleGruppe")
-        If IsNumber(Ziel) Then
+        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Ziel) Then
             If CInt(Ziel) > 0 Then
                 Select Case ID_Kategorie
                     Case eKategorie.Voegel
@@ -105,17 +99,17 @@ Partial Public Class ShortcutBar
                         ' becomes tag 19005, keeping them apart from the 17000 range of ordinary
                         ' groups.
                         Call Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & CStr(eApplicationPage.Voegel_Artsteckbrief), _App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Artengruppe", "tblSpezielleArtengruppen", "ID_SpezielleGruppe=" & CStr(CInt(Ziel)), 0, Nothing, True), 19000 + CInt(Ziel))
-                    Case eKategorie.Fledermause
+                    Case eKategorie.Saeugetiere
                         Call Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & CStr(eApplicationPage.Fledermause_Artsteckbrief), _App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Artengruppe", "tblSpezielleArtengruppen", "ID_SpezielleGruppe=" & CStr(CInt(Ziel)), 0, Nothing, True), 19000 + CInt(Ziel))
-                    Case eKategorie.Libellen
+                    Case eKategorie.Wirbellose
                         Call Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & CStr(eApplicationPage.Libellen_Artsteckbrief), _App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Artengruppe", "tblSpezielleArtengruppen", "ID_SpezielleGruppe=" & CStr(CInt(Ziel)), 0, Nothing, True), 19000 + CInt(Ziel))
                     Case eKategorie.Pflanzen
                         Call Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & CStr(eApplicationPage.Pflanzen_Artsteckbrief), _App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Artengruppe", "tblSpezielleArtengruppen", "ID_SpezielleGruppe=" & CStr(CInt(Ziel)), 0, Nothing, True), 19000 + CInt(Ziel))
-                    Case eKategorie.Kaefer
+                    Case eKategorie.Wirbellose
                         Call Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & CStr(eApplicationPage.Kaefer_Artsteckbrief), _App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Artengruppe", "tblSpezielleArtengruppen", "ID_SpezielleGruppe=" & CStr(CInt(Ziel)), 0, Nothing, True), 19000 + CInt(Ziel))
-                    Case eKategorie.Huftiere
+                    Case eKategorie.Saeugetiere
                         Call Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & CStr(eApplicationPage.Huftier_Artsteckbrief), _App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Artengruppe", "tblSpezielleArtengruppen", "ID_SpezielleGruppe=" & CStr(CInt(Ziel)), 0, Nothing, True), 19000 + CInt(Ziel))
-                    Case eKategorie.Sonstige
+                    Case eKategorie.Alle
                         Call Control_Set_ModulPageButton_Eingabe("cmd_Page_Eingabe_" & CStr(eApplicationPage.Sonstige_Artsteckbrief), _App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Artengruppe", "tblSpezielleArtengruppen", "ID_SpezielleGruppe=" & CStr(CInt(Ziel)), 0, Nothing, True), 19000 + CInt(Ziel))
                 End Select
                 ' Here the group ID is 0 and the special-group ID is set.
@@ -138,7 +132,7 @@ Partial Public Class ShortcutBar
         Dim SenderTag As Object = Nothing
 
         If SenderTag Is Nothing Then SenderTag = sender.tag
-        If IsNumber(SenderTag) Then
+        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(SenderTag) Then
             Select Case CInt(SenderTag)
                 Case 3080
                     Call Control_ShowContextMenu(eModule.Stammdaten, "cmd_Page_Stammdaten_" & CStr(3080), sender)
@@ -199,7 +193,7 @@ Partial Public Class ShortcutBar
                             Select Case _App.Version.AppEdition
                                 Case eAppEdition.BirdBase
                                     Return cBrowserLink_OnlineHilfeBirdBase
-                                Case eAppEdition.Base
+                                Case eAppEdition.NoSpecificEdition
                                     If _App.Optionen.AddInSettings.IsShowModul_BatBase Then
                                         Return "https://help.fieldrecords.example/server/"
                                     Else
@@ -208,7 +202,7 @@ Partial Public Class ShortcutBar
                             End Select
                         Case eAppType.Professional
                             Return cBrowserLink_OnlineHilfeProfessional
-                        Case eAppType.Base
+                        Case eAppType.Home
                             Return cBrowserLink_OnlineHilfeHome
                     End Select
                 End If

@@ -136,7 +136,7 @@ Partial Public Class ShortcutBar
 
         ' Button states are set again on every selection change. This keeps them matched to the
         ' current user group even after a change of user.
-        If Application.User.UserGroup = eUserGroup.Keinen Then
+        If Application.User.UserGroup = eUserGroup.Benutzerverwaltung_0 Then
             'Zugangsberechtigung deaktivieren
             If _KryptonDropButtons.ContainsKey(eMenuConstants.AnsichtBatBase.ToString) Then _KryptonDropButtons(eMenuConstants.AnsichtBatBase.ToString).Enabled = False
             If _KryptonDropButtons.ContainsKey(eMenuConstants.NeuDatensatz.ToString) Then _KryptonDropButtons(eMenuConstants.NeuDatensatz.ToString).Enabled = False

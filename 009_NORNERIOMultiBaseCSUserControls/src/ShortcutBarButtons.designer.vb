@@ -89,11 +89,11 @@ Partial Class ShortcutBarButtons
         Me.cboLayerName.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboLayerName.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboLayerName.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboLayerName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.cboLayerName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboLayerName.ButtonTabStop = False
         Me.cboLayerName.ButtonToolTip = ""
         Me.cboLayerName.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboLayerName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Multiselect
+        Me.cboLayerName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboLayerName.ContextMenuInt = Nothing
         Me.cboLayerName.DisplayMember = ""
         Me.cboLayerName.DisplayText = ""
@@ -133,7 +133,7 @@ Partial Class ShortcutBarButtons
         Me.cboLayerName.TextBackColor = System.Drawing.Color.White
         Me.cboLayerName.TextColor = System.Drawing.Color.Black
         Me.cboLayerName.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboLayerName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.cboLayerName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.cboLayerName.Value = ""
         Me.cboLayerName.ValueMember = ""
         '
@@ -156,11 +156,11 @@ Partial Class ShortcutBarButtons
         Me.cboSize.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboSize.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboSize.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboSize.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.cboSize.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboSize.ButtonTabStop = False
         Me.cboSize.ButtonToolTip = ""
         Me.cboSize.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboSize.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Multiselect
+        Me.cboSize.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboSize.ContextMenuInt = Nothing
         Me.cboSize.DisplayMember = ""
         Me.cboSize.DisplayText = ""
@@ -200,7 +200,7 @@ Partial Class ShortcutBarButtons
         Me.cboSize.TextBackColor = System.Drawing.Color.White
         Me.cboSize.TextColor = System.Drawing.Color.Black
         Me.cboSize.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboSize.Type = NORNERIO.Standard.Controls.Eingabe.eType.Numeric
+        Me.cboSize.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboSize.Value = ""
         Me.cboSize.ValueMember = ""
         '
@@ -210,11 +210,11 @@ Partial Class ShortcutBarButtons
         Me.cboColor.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboColor.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboColor.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboColor.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.cboColor.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboColor.ButtonTabStop = False
         Me.cboColor.ButtonToolTip = ""
         Me.cboColor.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboColor.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Multiselect
+        Me.cboColor.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboColor.ContextMenuInt = Nothing
         Me.cboColor.DisplayMember = ""
         Me.cboColor.DisplayText = ""
@@ -254,7 +254,7 @@ Partial Class ShortcutBarButtons
         Me.cboColor.TextBackColor = System.Drawing.Color.White
         Me.cboColor.TextColor = System.Drawing.Color.Black
         Me.cboColor.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboColor.Type = NORNERIO.Standard.Controls.Eingabe.eType.Numeric
+        Me.cboColor.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboColor.Value = ""
         Me.cboColor.ValueMember = ""
         '

@@ -151,22 +151,22 @@ Public Class ShortcutBarButtons
             .AddItem(2001, "Sachsen-Grün", "", Nothing)
             .AddItem(1201, "Schwarz", "", Nothing)
             .AddItem(1701, "Violett", "", Nothing)
-            .Value = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "Fundpunktfarbe", eFundpunkte.BlauDunkel)
+            .Value = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "Fundpunktfarbe", eFundpunkte.A_Dark_Blue)
             ' A stored colour that is not one of these eFundpunkte members is reset to BlauDunkel.
             Select Case CInt(.Value)
-                Case eFundpunkte.Schwarz
-                Case eFundpunkte.BlauDunkel
-                Case eFundpunkte.Grün
-                Case eFundpunkte.Grau_dunkel
-                Case eFundpunkte.Orange
-                Case eFundpunkte.Rot_dunkel
-                Case eFundpunkte.Violett
-                Case eFundpunkte.BlauHell
-                Case eFundpunkte.Grau_hell
-                Case eFundpunkte.Rot_hell
-                Case eFundpunkte.Sachsen_Grün
+                Case eFundpunkte.J_Black
+                Case eFundpunkte.A_Dark_Blue
+                Case eFundpunkte.E_Dark_Green
+                Case eFundpunkte.C_Dark_Grey
+                Case eFundpunkte.F_Dark_Orange
+                Case eFundpunkte.G_Dark_Red
+                Case eFundpunkte.K_Dark_Violett
+                Case eFundpunkte.B_Light_Blue
+                Case eFundpunkte.D_Light_Grey
+                Case eFundpunkte.H_Light_Red
+                Case eFundpunkte.I_Sachsen_Green
                 Case Else
-                    .Value = eFundpunkte.BlauDunkel
+                    .Value = eFundpunkte.A_Dark_Blue
             End Select
         End With
         With cboLayerName
@@ -243,9 +243,9 @@ Public Class ShortcutBarButtons
                 ' "Aktueller Filter" sends the Relation data source, and "Ausgewählte
                 ' Beobachtungen" sends Selektion. The module, layer, colours and size are read at
                 ' click time.
-                RaiseEvent ShowInMap(BaseClasses.clsEnums.eDataSourceMode.Relation, Zielmodul, LayerName, cboColor.Value, cboColorGis.SelectedColor, PointSize)
+                RaiseEvent ShowInMap(BaseClasses.clsEnums.eDataSourceMode.DataBase, Zielmodul, LayerName, cboColor.Value, cboColorGis.SelectedColor, PointSize)
             Case cMenu_ExportModus_Selected
-                RaiseEvent ShowInMap(BaseClasses.clsEnums.eDataSourceMode.Selektion, Zielmodul, LayerName, cboColor.Value, cboColorGis.SelectedColor, PointSize)
+                RaiseEvent ShowInMap(BaseClasses.clsEnums.eDataSourceMode.SelectedEntrys, Zielmodul, LayerName, cboColor.Value, cboColorGis.SelectedColor, PointSize)
         End Select
 
     End Sub
@@ -289,7 +289,7 @@ Public Class ShortcutBarButtons
                     .Visible = False
                     .Clear()
                     .IsSorted = False
-                    .Type = Eingabe.eType.Numeric
+                    .Type = Eingabe.eType.DropDownList
                     .AllowedChars = "0123456789"
                     .EingabeToolTip = "Größe des Fundpunktes in der Karte"
                     .ButtonToolTip = "Größe des Fundpunktes in der Karte"

@@ -245,8 +245,8 @@ Partial Public Class Zusatzmodule
         Set(ByVal value As eAddInType)
             ' Types without a description or not available fall back to None before the equality
             ' check, so normalising to the current value skips the reload.
-            If clsEnums.GetEnumDescription(value).Trim = "" Then value = eAddInType.None
-            If Not AddInDataList.IsAddInAvailable(value) Then value = eAddInType.None
+            If clsEnums.GetEnumDescription(value).Trim = "" Then value = eAddInType.Unbekannt
+            If Not AddInDataList.IsAddInAvailable(value) Then value = eAddInType.Unbekannt
             If _AddInType = value Then Exit Property
             _AddInType = value
             Me.Zusatzmodule_Daten.AddInType = AddInType

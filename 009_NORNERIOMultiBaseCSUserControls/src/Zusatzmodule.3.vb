@@ -239,7 +239,7 @@ Partial Public Class Zusatzmodule
                     _Aufnahme = New clsAufnahme(_App, value)
                     RefreshData(True)
                 Else
-                    If Not clsGlobalFunctions.GUID_Equal(_Aufnahme.GUID_Aufnahme, value) Then
+                    If Not BaseClasses.clsGlobalFunctions.GUID_Equal(_Aufnahme.GUID_Aufnahme, value) Then
                         _Aufnahme.GUID_Aufnahme = value
                         RefreshData(True)
                     End If
@@ -282,7 +282,7 @@ Partial Public Class Zusatzmodule
                         Me.Cursor = Cursors.Default
                         Exit Property
                     End If
-                    If Not clsGlobalFunctions.GUID_Equal(_Aufnahme.GUID_Ort, value.GUID_Ort) Then
+                    If Not BaseClasses.clsGlobalFunctions.GUID_Equal(_Aufnahme.GUID_Ort, value.GUID_Ort) Then
                         _Aufnahme.GUID_Ort = value.GUID_Ort
                         RefreshData(True)
                     End If
@@ -322,7 +322,7 @@ Partial Public Class Zusatzmodule
                         RaiseEvent SelectionChanged()
                         Exit Property
                     End If
-                    If Not clsGlobalFunctions.GUID_Equal(_Aufnahme.GUID_Ort, value) Then
+                    If Not BaseClasses.clsGlobalFunctions.GUID_Equal(_Aufnahme.GUID_Ort, value) Then
                         _Aufnahme.GUID_Ort = value
                         RefreshData(True)
                     End If
@@ -333,7 +333,7 @@ Partial Public Class Zusatzmodule
                         _Ort = New clsOrt(_App, value, False)
                         RefreshData(True)
                     Else
-                        If Not clsGlobalFunctions.GUID_Equal(_Ort.GUID_Ort, value) Then
+                        If Not BaseClasses.clsGlobalFunctions.GUID_Equal(_Ort.GUID_Ort, value) Then
                             _Ort.GUID_Ort = value
                             RefreshData(True)
                         End If

@@ -43,7 +43,7 @@ Partial Class Zusatzmodule_Biberrevieritems
 		Me.GridGroupingControl.ColumnMinWidth = 100
 		Me.GridGroupingControl.Dock = System.Windows.Forms.DockStyle.Fill
 		Me.GridGroupingControl.ExcludeColumns = CType(resources.GetObject("GridGroupingControl.ExcludeColumns"), System.Collections.Generic.List(Of String))
-		Me.GridGroupingControl.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.Standard
+		Me.GridGroupingControl.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.Simple
 		Me.GridGroupingControl.FreezeCaption = False
 		Me.GridGroupingControl.InternContextmenuOnHeaders_Enabled = False
 		Me.GridGroupingControl.InternContextmenuOnHeaders_ShowColumnSchema = False

@@ -49,7 +49,7 @@ Public Class Zusatzmodule_Daten_Fische
         ' Rebuild the cached survey record when the site now points to a different record or the
         ' application has switched to another database file, so that a record loaded from the old
         ' database is never shown.
-        If Not clsGlobalFunctions.GUID_Equal(_Aufnahme.GUID_Aufnahme, GUID_Aufnahme) _
+        If Not BaseClasses.clsGlobalFunctions.GUID_Equal(_Aufnahme.GUID_Aufnahme, GUID_Aufnahme) _
          Or _App.Database.DataBasePath <> _Aufnahme.Application.Database.DataBasePath Then
           _Aufnahme = New clsAufnahme(_App, GUID_Aufnahme)
         End If
@@ -63,7 +63,7 @@ Public Class Zusatzmodule_Daten_Fische
       ' Empty means not looked up yet. The first read queries tblAufnahme for this site's record
       ' of type 4 and caches the GUID. If there is no row, NZ yields "" and the query runs again
       ' on the next read.
-      If _GUID_Aufnahme.Trim = "" Then _GUID_Aufnahme = clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Aufnahme", "tblAufnahme", "GUID_Ort=" & clsGlobalFunctions.FormatGUID(_Ort.GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND ID_Aufnahmetyp=" & 4, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction), "").ToString
+      If _GUID_Aufnahme.Trim = "" Then _GUID_Aufnahme = BaseClasses.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Aufnahme", "tblAufnahme", "GUID_Ort=" & BaseClasses.clsGlobalFunctions.FormatGUID(_Ort.GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND ID_Aufnahmetyp=" & 4, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction), "").ToString
       Return CStr(_GUID_Aufnahme)
     End Get
   End Property
@@ -83,7 +83,7 @@ Public Class Zusatzmodule_Daten_Fische
       Else
         ' The cached record GUID is reset only when the site GUID actually changes, which avoids a
         ' repeated lookup.
-        If Not clsGlobalFunctions.GUID_Equal(_Ort.GUID_Ort, value) Then
+        If Not BaseClasses.clsGlobalFunctions.GUID_Equal(_Ort.GUID_Ort, value) Then
           _Ort.GUID_Ort = value
           _GUID_Aufnahme = ""
         End If

@@ -93,12 +93,12 @@ Partial Class Zusatzmodule_Daten_Fische_Standard
         Me.txtBewirtschaftungsart.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBewirtschaftungsart.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBewirtschaftungsart.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBewirtschaftungsart.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Suche
+        Me.txtBewirtschaftungsart.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtBewirtschaftungsart.ButtonImageUser = Nothing
         Me.txtBewirtschaftungsart.ButtonTabStop = False
         Me.txtBewirtschaftungsart.ButtonToolTip = ""
         Me.txtBewirtschaftungsart.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBewirtschaftungsart.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ListCombo
+        Me.txtBewirtschaftungsart.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtBewirtschaftungsart.ContextMenuInt = Nothing
         Me.txtBewirtschaftungsart.DisplayMember = ""
         Me.txtBewirtschaftungsart.DisplayText = ""
@@ -147,7 +147,7 @@ Partial Class Zusatzmodule_Daten_Fische_Standard
         Me.txtBewirtschaftungsart.TextColor = System.Drawing.Color.Black
         Me.txtBewirtschaftungsart.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBewirtschaftungsart.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtBewirtschaftungsart.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtBewirtschaftungsart.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBewirtschaftungsart.Value = ""
         Me.txtBewirtschaftungsart.ValueMember = ""
         '
@@ -159,12 +159,12 @@ Partial Class Zusatzmodule_Daten_Fische_Standard
         Me.txtErfassungskategorie.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtErfassungskategorie.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtErfassungskategorie.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtErfassungskategorie.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Suche
+        Me.txtErfassungskategorie.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtErfassungskategorie.ButtonImageUser = Nothing
         Me.txtErfassungskategorie.ButtonTabStop = False
         Me.txtErfassungskategorie.ButtonToolTip = ""
         Me.txtErfassungskategorie.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtErfassungskategorie.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ListCombo
+        Me.txtErfassungskategorie.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtErfassungskategorie.ContextMenuInt = Nothing
         Me.txtErfassungskategorie.DisplayMember = ""
         Me.txtErfassungskategorie.DisplayText = ""
@@ -213,7 +213,7 @@ Partial Class Zusatzmodule_Daten_Fische_Standard
         Me.txtErfassungskategorie.TextColor = System.Drawing.Color.Black
         Me.txtErfassungskategorie.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtErfassungskategorie.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtErfassungskategorie.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtErfassungskategorie.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtErfassungskategorie.Value = ""
         Me.txtErfassungskategorie.ValueMember = ""
         '
@@ -225,12 +225,12 @@ Partial Class Zusatzmodule_Daten_Fische_Standard
         Me.txtDurchfuehrender.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtDurchfuehrender.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtDurchfuehrender.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtDurchfuehrender.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Suche
+        Me.txtDurchfuehrender.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtDurchfuehrender.ButtonImageUser = Nothing
         Me.txtDurchfuehrender.ButtonTabStop = False
         Me.txtDurchfuehrender.ButtonToolTip = ""
         Me.txtDurchfuehrender.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtDurchfuehrender.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ListCombo
+        Me.txtDurchfuehrender.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtDurchfuehrender.ContextMenuInt = Nothing
         Me.txtDurchfuehrender.DisplayMember = ""
         Me.txtDurchfuehrender.DisplayText = ""
@@ -279,7 +279,7 @@ Partial Class Zusatzmodule_Daten_Fische_Standard
         Me.txtDurchfuehrender.TextColor = System.Drawing.Color.Black
         Me.txtDurchfuehrender.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtDurchfuehrender.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtDurchfuehrender.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtDurchfuehrender.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtDurchfuehrender.Value = ""
         Me.txtDurchfuehrender.ValueMember = ""
         '
@@ -318,12 +318,12 @@ Partial Class Zusatzmodule_Daten_Fische_Standard
         Me.txtAnlass.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnlass.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnlass.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnlass.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Suche
+        Me.txtAnlass.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnlass.ButtonImageUser = Nothing
         Me.txtAnlass.ButtonTabStop = False
         Me.txtAnlass.ButtonToolTip = ""
         Me.txtAnlass.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnlass.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ListCombo
+        Me.txtAnlass.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtAnlass.ContextMenuInt = Nothing
         Me.txtAnlass.DisplayMember = ""
         Me.txtAnlass.DisplayText = ""
@@ -372,7 +372,7 @@ Partial Class Zusatzmodule_Daten_Fische_Standard
         Me.txtAnlass.TextColor = System.Drawing.Color.Black
         Me.txtAnlass.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnlass.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnlass.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtAnlass.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnlass.Value = ""
         Me.txtAnlass.ValueMember = ""
         '
@@ -384,12 +384,12 @@ Partial Class Zusatzmodule_Daten_Fische_Standard
         Me.txtDatum.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtDatum.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtDatum.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtDatum.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Suche
+        Me.txtDatum.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtDatum.ButtonImageUser = Nothing
         Me.txtDatum.ButtonTabStop = False
         Me.txtDatum.ButtonToolTip = ""
         Me.txtDatum.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtDatum.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ListCombo
+        Me.txtDatum.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtDatum.ContextMenuInt = Nothing
         Me.txtDatum.DisplayMember = ""
         Me.txtDatum.DisplayText = ""
@@ -438,7 +438,7 @@ Partial Class Zusatzmodule_Daten_Fische_Standard
         Me.txtDatum.TextColor = System.Drawing.Color.Black
         Me.txtDatum.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtDatum.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtDatum.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtDatum.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtDatum.Value = ""
         Me.txtDatum.ValueMember = ""
         '
@@ -450,12 +450,12 @@ Partial Class Zusatzmodule_Daten_Fische_Standard
         Me.txtNummer.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtNummer.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtNummer.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtNummer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Suche
+        Me.txtNummer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtNummer.ButtonImageUser = Nothing
         Me.txtNummer.ButtonTabStop = False
         Me.txtNummer.ButtonToolTip = ""
         Me.txtNummer.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtNummer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ListCombo
+        Me.txtNummer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtNummer.ContextMenuInt = Nothing
         Me.txtNummer.DisplayMember = ""
         Me.txtNummer.DisplayText = ""
@@ -504,7 +504,7 @@ Partial Class Zusatzmodule_Daten_Fische_Standard
         Me.txtNummer.TextColor = System.Drawing.Color.Black
         Me.txtNummer.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtNummer.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtNummer.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtNummer.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtNummer.Value = ""
         Me.txtNummer.ValueMember = ""
         '
@@ -516,12 +516,12 @@ Partial Class Zusatzmodule_Daten_Fische_Standard
         Me.txtHierarchie.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtHierarchie.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtHierarchie.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtHierarchie.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Suche
+        Me.txtHierarchie.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtHierarchie.ButtonImageUser = Nothing
         Me.txtHierarchie.ButtonTabStop = False
         Me.txtHierarchie.ButtonToolTip = ""
         Me.txtHierarchie.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtHierarchie.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ListCombo
+        Me.txtHierarchie.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtHierarchie.ContextMenuInt = Nothing
         Me.txtHierarchie.DisplayMember = ""
         Me.txtHierarchie.DisplayText = ""
@@ -570,7 +570,7 @@ Partial Class Zusatzmodule_Daten_Fische_Standard
         Me.txtHierarchie.TextColor = System.Drawing.Color.Black
         Me.txtHierarchie.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtHierarchie.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtHierarchie.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtHierarchie.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtHierarchie.Value = ""
         Me.txtHierarchie.ValueMember = ""
         '
@@ -591,12 +591,12 @@ Partial Class Zusatzmodule_Daten_Fische_Standard
         Me.txtGewaesser.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtGewaesser.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtGewaesser.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtGewaesser.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Suche
+        Me.txtGewaesser.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtGewaesser.ButtonImageUser = Nothing
         Me.txtGewaesser.ButtonTabStop = False
         Me.txtGewaesser.ButtonToolTip = ""
         Me.txtGewaesser.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtGewaesser.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ListCombo
+        Me.txtGewaesser.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtGewaesser.ContextMenuInt = Nothing
         Me.txtGewaesser.DisplayMember = ""
         Me.txtGewaesser.DisplayText = ""
@@ -645,7 +645,7 @@ Partial Class Zusatzmodule_Daten_Fische_Standard
         Me.txtGewaesser.TextColor = System.Drawing.Color.Black
         Me.txtGewaesser.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtGewaesser.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtGewaesser.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtGewaesser.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtGewaesser.Value = ""
         Me.txtGewaesser.ValueMember = ""
         '
@@ -684,12 +684,12 @@ Partial Class Zusatzmodule_Daten_Fische_Standard
         Me.txtProbestrecke.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtProbestrecke.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtProbestrecke.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtProbestrecke.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Suche
+        Me.txtProbestrecke.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtProbestrecke.ButtonImageUser = Nothing
         Me.txtProbestrecke.ButtonTabStop = False
         Me.txtProbestrecke.ButtonToolTip = ""
         Me.txtProbestrecke.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtProbestrecke.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ListCombo
+        Me.txtProbestrecke.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtProbestrecke.ContextMenuInt = Nothing
         Me.txtProbestrecke.DisplayMember = ""
         Me.txtProbestrecke.DisplayText = ""
@@ -738,7 +738,7 @@ Partial Class Zusatzmodule_Daten_Fische_Standard
         Me.txtProbestrecke.TextColor = System.Drawing.Color.Black
         Me.txtProbestrecke.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtProbestrecke.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtProbestrecke.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtProbestrecke.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtProbestrecke.Value = ""
         Me.txtProbestrecke.ValueMember = ""
         '

@@ -42,7 +42,7 @@ Public Class Zusatzmodule_Daten_Fische_Standard
                     ' The cached record is rebuilt when its id no longer matches or when the
                     ' application now points at a different database path, so switching databases
                     ' never shows a record from the old one.
-                    If Not clsGlobalFunctions.GUID_Equal(_Aufnahme.GUID_Aufnahme, GUID_Aufnahme) Or _App.Database.DataBasePath <> _Aufnahme.Application.Database.DataBasePath Then _Aufnahme = New clsAufnahme(_App, GUID_Aufnahme)
+                    If Not BaseClasses.clsGlobalFunctions.GUID_Equal(_Aufnahme.GUID_Aufnahme, GUID_Aufnahme) Or _App.Database.DataBasePath <> _Aufnahme.Application.Database.DataBasePath Then _Aufnahme = New clsAufnahme(_App, GUID_Aufnahme)
 
                 End If
 
@@ -61,7 +61,7 @@ Public Class Zusatzmodule_Daten_Fische_Standard
                 If _GUID_Aufnahme.Trim = "" Then
                     ' Takes the site's record of type 4. If none exists the result is "", which
                     ' leaves the cache empty, so the lookup runs again on every read.
-                    _GUID_Aufnahme = clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Aufnahme", "tblAufnahme", "GUID_Ort=" & clsGlobalFunctions.FormatGUID(_Ort.GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND " & "ID_Aufnahmetyp=" & 4, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString
+                    _GUID_Aufnahme = BaseClasses.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Aufnahme", "tblAufnahme", "GUID_Ort=" & BaseClasses.clsGlobalFunctions.FormatGUID(_Ort.GUID_Ort, _App.Database.OLEDBConnection, ",", True) & " AND " & "ID_Aufnahmetyp=" & 4, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString
                 End If
                 Return _GUID_Aufnahme
 
@@ -87,7 +87,7 @@ Public Class Zusatzmodule_Daten_Fische_Standard
                 _Ort = New clsOrt(_App, value, False)
                 _GUID_Aufnahme = ""
             Else
-                If Not clsGlobalFunctions.GUID_Equal(_Ort.GUID_Ort, value) Then
+                If Not BaseClasses.clsGlobalFunctions.GUID_Equal(_Ort.GUID_Ort, value) Then
                     ' The existing site object is changed in place, so whoever passed it in
                     ' through Ort sees the new id too.
                     _Ort.GUID_Ort = value
@@ -128,7 +128,7 @@ Public Class Zusatzmodule_Daten_Fische_Standard
             txtAnlass.Value = Aufnahme.Details.GetWertText(36)
             txtBewirtschaftungsart.Value = Aufnahme.Details.GetWertText(38)
             txtDatum.Value = CStr(Aufnahme.Datum.Value)
-            txtDurchfuehrender.Value = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.beobachter, Aufnahme.GUID_Beobachter, clsEnums.eSprache.Deutsch)
+            txtDurchfuehrender.Value = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.beobachter, Aufnahme.GUID_Beobachter, clsEnums.eSprache.German)
             txtErfassungskategorie.Value = Aufnahme.Details.GetWertText(37)
         End If
         Me.ResumeLayout()

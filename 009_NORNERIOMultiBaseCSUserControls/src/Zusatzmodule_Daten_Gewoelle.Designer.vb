@@ -233,12 +233,12 @@ Partial Class Zusatzmodule_Daten_Gewoelle
         Me.txtOrtsbezeichnung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtOrtsbezeichnung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtOrtsbezeichnung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtOrtsbezeichnung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ellipse_1_
+        Me.txtOrtsbezeichnung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtOrtsbezeichnung.ButtonImageUser = Nothing
         Me.txtOrtsbezeichnung.ButtonTabStop = False
         Me.txtOrtsbezeichnung.ButtonToolTip = "Fundort suchen..."
         Me.txtOrtsbezeichnung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtOrtsbezeichnung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Ende
+        Me.txtOrtsbezeichnung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtOrtsbezeichnung.ContextMenuInt = Nothing
         Me.txtOrtsbezeichnung.DisplayMember = ""
         Me.txtOrtsbezeichnung.DisplayText = ""
@@ -488,12 +488,12 @@ Partial Class Zusatzmodule_Daten_Gewoelle
         Me.txtBemerkung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBemerkung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBemerkung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ellipse_1_
+        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtBemerkung.ButtonImageUser = Nothing
         Me.txtBemerkung.ButtonTabStop = False
         Me.txtBemerkung.ButtonToolTip = ""
         Me.txtBemerkung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Ende
+        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtBemerkung.ContextMenuInt = Nothing
         Me.txtBemerkung.DisplayMember = ""
         Me.txtBemerkung.DisplayText = ""
@@ -554,12 +554,12 @@ Partial Class Zusatzmodule_Daten_Gewoelle
         Me.txtDatum.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtDatum.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtDatum.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtDatum.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ellipse_1_
+        Me.txtDatum.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtDatum.ButtonImageUser = Nothing
         Me.txtDatum.ButtonTabStop = False
         Me.txtDatum.ButtonToolTip = "Datum auswählen"
         Me.txtDatum.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtDatum.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Ende
+        Me.txtDatum.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtDatum.ContextMenuInt = Nothing
         Me.txtDatum.DisplayMember = ""
         Me.txtDatum.DisplayText = ""
@@ -608,7 +608,7 @@ Partial Class Zusatzmodule_Daten_Gewoelle
         Me.txtDatum.TextColor = System.Drawing.Color.Black
         Me.txtDatum.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtDatum.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtDatum.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox_Datepicker
+        Me.txtDatum.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtDatum.Value = ""
         Me.txtDatum.ValueMember = ""
         '

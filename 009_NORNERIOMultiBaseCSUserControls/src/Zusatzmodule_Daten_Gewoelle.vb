@@ -150,7 +150,7 @@ Public Class Zusatzmodule_Daten_Gewoelle
             If _Aufnahme Is Nothing Then
                 _Aufnahme = New clsAufnahme(_App, Value)
             Else
-                If clsGlobalFunctions.GUID_Equal(_Aufnahme.GUID_Aufnahme, Value) = False Then
+                If BaseClasses.clsGlobalFunctions.GUID_Equal(_Aufnahme.GUID_Aufnahme, Value) = False Then
                     If _Aufnahme.GUID_Aufnahme.Trim <> "" Then
                         bStore = Store(False, sError)
                         If bStore = False Then
@@ -211,7 +211,7 @@ Public Class Zusatzmodule_Daten_Gewoelle
         ' already empty, as with month/year records. A new Aufnahme, or one that had a full date,
         ' must get a valid date.
         If IsDate(txtDatum.Value) = False Then
-            If clsGlobalFunctions.GUID_Empty(_Aufnahme.GUID_Aufnahme) = True Then
+            If BaseClasses.clsGlobalFunctions.GUID_Empty(_Aufnahme.GUID_Aufnahme) = True Then
                 Errors.Add("Bitte wählen Sie ein Beobachtungsdatum aus.")
                 Value = False
             Else
@@ -366,7 +366,7 @@ Public Class Zusatzmodule_Daten_Gewoelle
         If CanEdit = False Then Return True
 
         If CanStore(sErrors) = False Then
-            ErrorMsg = clsGlobalFunctions.StringListToString(sErrors, "", "", True, "", vbCrLf)
+            ErrorMsg = BaseClasses.clsGlobalFunctions.StringListToString(sErrors, "", "", True, "", vbCrLf)
             Return False
         End If
 
@@ -445,7 +445,7 @@ Public Class Zusatzmodule_Daten_Gewoelle
 
         ' In month/year mode the date is locked even with edit rights, because it is not a date
         ' the picker or CanStore can handle. The label switches to match.
-        If txtDatum.Type = eType.Textbox_Date Then
+        If txtDatum.Type = eType.Textbox Then
             txtDatum.IsButtonEnabled = bCanEdit
             txtDatum.IsReadOnly = Not bCanEdit
             lblDatum.Text = "Datum"
@@ -462,7 +462,7 @@ Public Class Zusatzmodule_Daten_Gewoelle
         txtHerkunft.Value = ""
         txtSammlung.Value = ""
         txtBestimmer.Value = ""
-        txtDatum.Type = eType.Textbox_Date
+        txtDatum.Type = eType.Textbox
         txtDatum.Value = ""
 
         txtOrtsbezeichnung.Value = ""
@@ -489,18 +489,18 @@ Public Class Zusatzmodule_Daten_Gewoelle
         ' The three GUIDs are looked up only when the cache is empty and the Aufnahme is saved. A
         ' missing row gives "" through NZ.
         If _GUID_Herkunft.Trim = "" And _Aufnahme.GUID_Aufnahme.Trim <> "" Then
-            _GUID_Herkunft = clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Herkunft", "tblDaten",
-                                                            "GUID_Group=" & clsGlobalFunctions.FormatGUID(_Aufnahme.GUID_Aufnahme, _App.Database.OLEDBConnection, ",", True),
+            _GUID_Herkunft = BaseClasses.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Herkunft", "tblDaten",
+                                                            "GUID_Group=" & BaseClasses.clsGlobalFunctions.FormatGUID(_Aufnahme.GUID_Aufnahme, _App.Database.OLEDBConnection, ",", True),
                                                             _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString
         End If
         If _GUID_Sammlung.Trim = "" And _Aufnahme.GUID_Aufnahme.Trim <> "" Then
-            _GUID_Sammlung = clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Sammlung", "tblDaten",
-                                                            "GUID_Group=" & clsGlobalFunctions.FormatGUID(_Aufnahme.GUID_Aufnahme, _App.Database.OLEDBConnection, ",", True),
+            _GUID_Sammlung = BaseClasses.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Sammlung", "tblDaten",
+                                                            "GUID_Group=" & BaseClasses.clsGlobalFunctions.FormatGUID(_Aufnahme.GUID_Aufnahme, _App.Database.OLEDBConnection, ",", True),
                                                             _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString
         End If
         If _GUID_Bestimmer.Trim = "" And _Aufnahme.GUID_Aufnahme.Trim <> "" Then
-            _GUID_Bestimmer = clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Bestimmer", "tblDaten",
-                                                            "GUID_Group=" & clsGlobalFunctions.FormatGUID(_Aufnahme.GUID_Aufnahme, _App.Database.OLEDBConnection, ",", True),
+            _GUID_Bestimmer = BaseClasses.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Bestimmer", "tblDaten",
+                                                            "GUID_Group=" & BaseClasses.clsGlobalFunctions.FormatGUID(_Aufnahme.GUID_Aufnahme, _App.Database.OLEDBConnection, ",", True),
                                                             _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString
         End If
 
@@ -508,17 +508,17 @@ Public Class Zusatzmodule_Daten_Gewoelle
             txtOrtsbezeichnung.Value = _Aufnahme.Ort.Ortsbezeichnung
         End If
         If _Aufnahme.Datum IsNot Nothing Then
-            txtDatum.Type = eType.Textbox_Date
+            txtDatum.Type = eType.Textbox
             txtDatum.Value = _Aufnahme.Datum.Value.ToString("dd.MM.yyyy")
         Else
             ' Without a full date, Monat and Jahr are read from tblDaten. A two-digit month, a
             ' slash and a four-digit year give seven characters, the MaxLength set here. Month 0
             ' shows the year alone. Year 0 leaves an empty date field.
-            ID_Monat = CInt(clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Monat", "tblDaten",
-                                                            "GUID_Group=" & clsGlobalFunctions.FormatGUID(_Aufnahme.GUID_Aufnahme, _App.Database.OLEDBConnection, ",", True),
+            ID_Monat = CInt(BaseClasses.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Monat", "tblDaten",
+                                                            "GUID_Group=" & BaseClasses.clsGlobalFunctions.FormatGUID(_Aufnahme.GUID_Aufnahme, _App.Database.OLEDBConnection, ",", True),
                                                             _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0))
-            ID_Jahr = CInt(clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Jahr", "tblDaten",
-                                                            "GUID_Group=" & clsGlobalFunctions.FormatGUID(_Aufnahme.GUID_Aufnahme, _App.Database.OLEDBConnection, ",", True),
+            ID_Jahr = CInt(BaseClasses.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Jahr", "tblDaten",
+                                                            "GUID_Group=" & BaseClasses.clsGlobalFunctions.FormatGUID(_Aufnahme.GUID_Aufnahme, _App.Database.OLEDBConnection, ",", True),
                                                             _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), 0))
             If ID_Jahr > 0 Then
                 txtDatum.Type = eType.Textbox
@@ -530,7 +530,7 @@ Public Class Zusatzmodule_Daten_Gewoelle
                     txtDatum.Value = ID_Jahr
                 End If
             Else
-                txtDatum.Type = eType.Textbox_Date
+                txtDatum.Type = eType.Textbox
                 txtDatum.Value = ""
             End If
         End If
@@ -560,7 +560,7 @@ Public Class Zusatzmodule_Daten_Gewoelle
         Dim sDisplayMember As String = ""
 
         If Control Is txtBeobachter Then
-            If sValue.Trim = "" Then sValue = clsGlobalFunctions.FormatGUID_Std(Guid.Empty.ToString)
+            If sValue.Trim = "" Then sValue = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Guid.Empty.ToString)
 
             ' Beobachter and Bestimmer use the same dataset type, tblSammler_DataDefault.
             If txtBeobachter.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.tblSammler_DataDefault) = False Then
@@ -587,7 +587,7 @@ Public Class Zusatzmodule_Daten_Gewoelle
         End If
 
         If Control Is txtBestimmer Then
-            If sValue.Trim = "" Then sValue = clsGlobalFunctions.FormatGUID_Std(Guid.Empty.ToString)
+            If sValue.Trim = "" Then sValue = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Guid.Empty.ToString)
 
             If txtBestimmer.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.tblSammler_DataDefault) = False Then
                 oValues.Clear()
@@ -613,7 +613,7 @@ Public Class Zusatzmodule_Daten_Gewoelle
         End If
 
         If Control Is txtSammlung Then
-            If sValue.Trim = "" Then sValue = clsGlobalFunctions.FormatGUID_Std(Guid.Empty.ToString)
+            If sValue.Trim = "" Then sValue = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Guid.Empty.ToString)
 
             If txtSammlung.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.tblSammlung_Stamm) = False Then
                 oValues.Clear()
@@ -639,7 +639,7 @@ Public Class Zusatzmodule_Daten_Gewoelle
         End If
 
         If Control Is txtHerkunft Then
-            If sValue.Trim = "" Then sValue = clsGlobalFunctions.FormatGUID_Std(Guid.Empty.ToString)
+            If sValue.Trim = "" Then sValue = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Guid.Empty.ToString)
 
             ' Herkunft uses tblSammler_Stamm, not the DataDefault set of the collector fields.
             If txtHerkunft.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.tblSammler_Stamm) = False Then

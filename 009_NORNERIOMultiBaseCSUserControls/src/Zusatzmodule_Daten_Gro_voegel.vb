@@ -52,7 +52,7 @@ Public Class Zusatzmodule_Daten_Großvoegel
             If _Ort Is Nothing Then
                 _Ort = New clsOrt(_App, value, False)
             Else
-                If Not clsGlobalFunctions.GUID_Equal(_Ort.GUID_Ort, value) Then _Ort.GUID_Ort = value
+                If Not BaseClasses.clsGlobalFunctions.GUID_Equal(_Ort.GUID_Ort, value) Then _Ort.GUID_Ort = value
             End If
         End Set
     End Property

@@ -79,12 +79,12 @@ Partial Class Zusatzmodule_Daten_Grossvoegel
         Me.txtBemerkung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBemerkung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBemerkung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Window
+        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtBemerkung.ButtonImageUser = Nothing
         Me.txtBemerkung.ButtonTabStop = False
         Me.txtBemerkung.ButtonToolTip = ""
         Me.txtBemerkung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.IsChecked
+        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtBemerkung.ContextMenuInt = Nothing
         Me.txtBemerkung.DisplayMember = ""
         Me.txtBemerkung.DisplayText = ""
@@ -134,7 +134,7 @@ Partial Class Zusatzmodule_Daten_Grossvoegel
         Me.txtBemerkung.TextColor = System.Drawing.Color.Black
         Me.txtBemerkung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBemerkung.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBemerkung.Value = ""
         Me.txtBemerkung.ValueMember = ""
         '
@@ -146,12 +146,12 @@ Partial Class Zusatzmodule_Daten_Grossvoegel
         Me.txtOrtsbezeichnung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtOrtsbezeichnung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtOrtsbezeichnung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtOrtsbezeichnung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Window
+        Me.txtOrtsbezeichnung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtOrtsbezeichnung.ButtonImageUser = Nothing
         Me.txtOrtsbezeichnung.ButtonTabStop = False
         Me.txtOrtsbezeichnung.ButtonToolTip = ""
         Me.txtOrtsbezeichnung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtOrtsbezeichnung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.IsChecked
+        Me.txtOrtsbezeichnung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtOrtsbezeichnung.ContextMenuInt = Nothing
         Me.txtOrtsbezeichnung.DisplayMember = ""
         Me.txtOrtsbezeichnung.DisplayText = ""
@@ -200,7 +200,7 @@ Partial Class Zusatzmodule_Daten_Grossvoegel
         Me.txtOrtsbezeichnung.TextColor = System.Drawing.Color.Black
         Me.txtOrtsbezeichnung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtOrtsbezeichnung.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtOrtsbezeichnung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtOrtsbezeichnung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtOrtsbezeichnung.Value = ""
         Me.txtOrtsbezeichnung.ValueMember = ""
         '
@@ -212,12 +212,12 @@ Partial Class Zusatzmodule_Daten_Grossvoegel
         Me.txtRegion.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtRegion.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtRegion.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtRegion.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Window
+        Me.txtRegion.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtRegion.ButtonImageUser = Nothing
         Me.txtRegion.ButtonTabStop = False
         Me.txtRegion.ButtonToolTip = ""
         Me.txtRegion.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtRegion.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.IsChecked
+        Me.txtRegion.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtRegion.ContextMenuInt = Nothing
         Me.txtRegion.DisplayMember = ""
         Me.txtRegion.DisplayText = ""
@@ -266,7 +266,7 @@ Partial Class Zusatzmodule_Daten_Grossvoegel
         Me.txtRegion.TextColor = System.Drawing.Color.Black
         Me.txtRegion.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtRegion.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtRegion.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtRegion.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtRegion.Value = ""
         Me.txtRegion.ValueMember = ""
         '
@@ -287,12 +287,12 @@ Partial Class Zusatzmodule_Daten_Grossvoegel
         Me.txtMTB.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtMTB.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtMTB.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtMTB.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Window
+        Me.txtMTB.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtMTB.ButtonImageUser = Nothing
         Me.txtMTB.ButtonTabStop = False
         Me.txtMTB.ButtonToolTip = ""
         Me.txtMTB.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtMTB.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.IsChecked
+        Me.txtMTB.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtMTB.ContextMenuInt = Nothing
         Me.txtMTB.DisplayMember = ""
         Me.txtMTB.DisplayText = ""
@@ -341,7 +341,7 @@ Partial Class Zusatzmodule_Daten_Grossvoegel
         Me.txtMTB.TextColor = System.Drawing.Color.Black
         Me.txtMTB.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtMTB.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtMTB.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtMTB.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtMTB.Value = ""
         Me.txtMTB.ValueMember = ""
         '
@@ -380,12 +380,12 @@ Partial Class Zusatzmodule_Daten_Grossvoegel
         Me.txtBetreuer.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBetreuer.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBetreuer.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBetreuer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Window
+        Me.txtBetreuer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtBetreuer.ButtonImageUser = Nothing
         Me.txtBetreuer.ButtonTabStop = False
         Me.txtBetreuer.ButtonToolTip = ""
         Me.txtBetreuer.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBetreuer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.IsChecked
+        Me.txtBetreuer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtBetreuer.ContextMenuInt = Nothing
         Me.txtBetreuer.DisplayMember = ""
         Me.txtBetreuer.DisplayText = ""
@@ -434,7 +434,7 @@ Partial Class Zusatzmodule_Daten_Grossvoegel
         Me.txtBetreuer.TextColor = System.Drawing.Color.Black
         Me.txtBetreuer.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBetreuer.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtBetreuer.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtBetreuer.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBetreuer.Value = ""
         Me.txtBetreuer.ValueMember = ""
         '

@@ -76,7 +76,7 @@ Public Class Zusatzmodule_Details_Biber
                 ' An existing location object is changed in place, not replaced, so an object
                 ' passed in through Ort gets the new GUID too. An equal GUID keeps the cached
                 ' rows.
-                If Not clsGlobalFunctions.GUID_Equal(_Ort.GUID_Ort, value) Then
+                If Not BaseClasses.clsGlobalFunctions.GUID_Equal(_Ort.GUID_Ort, value) Then
                     _Ort.GUID_Ort = value
                     ResetDataset()
                 End If
@@ -105,7 +105,7 @@ Public Class Zusatzmodule_Details_Biber
         sbSql.Append("FROM tblGeometrieZusatzinfo ")
         ' The location filter sits inside the joined subquery, so every visible criterion still
         ' returns a row. Its value columns are null where the location has nothing stored.
-        sbSql.Append("LEFT OUTER JOIN (SELECT * FROM tblGeometrieDetails WHERE GUID_Ort=" & clsGlobalFunctions.FormatGUID(_Ort.GUID_Ort, _App.Database.OLEDBConnection, ",", True) & ") tblGeometrieDetails ON tblGeometrieZusatzinfo.ID_Zusatzinfo=tblGeometrieDetails.ID_Zusatzinfo ")
+        sbSql.Append("LEFT OUTER JOIN (SELECT * FROM tblGeometrieDetails WHERE GUID_Ort=" & BaseClasses.clsGlobalFunctions.FormatGUID(_Ort.GUID_Ort, _App.Database.OLEDBConnection, ",", True) & ") tblGeometrieDetails ON tblGeometrieZusatzinfo.ID_Zusatzinfo=tblGeometrieDetails.ID_Zusatzinfo ")
         sbSql.Append("LEFT OUTER JOIN tblGeometrieReferenzen ON tblGeometrieDetails.ID_Referenz = tblGeometrieReferenzen.ID_Referenz ")
         sbSql.Append("WHERE tblGeometrieZusatzinfo.Flag_Visible=1 AND ")
         ' This ID list fixes which criteria the panel shows.
@@ -131,7 +131,7 @@ Public Class Zusatzmodule_Details_Biber
         For Each row As DataRow In DataSet.Tables(0).Rows
             strWert = ""
             'Booleans erhalten Text "JA" und "NEIN"
-            Select Case clsGlobalFunctions.NZ(row("ID_Datentyp"), 0)
+            Select Case BaseClasses.clsGlobalFunctions.NZ(row("ID_Datentyp"), 0)
                 ' A stored "1" shows as Ja and "2" as Nein. Any other value shows blank.
                 Case 2
                     Select Case clsGlobalFunctions.NZ(row("Wert_Details"), "")
@@ -148,14 +148,14 @@ Public Class Zusatzmodule_Details_Biber
                     If strWert.Trim = "" Then strWert = CStr(clsGlobalFunctions.NZ(row("Wert_Details"), ""))
             End Select
 
-            intID = PropertyGridEx.Items.Add(clsGlobalFunctions.NZ(row("Kriterium"), "").ToString.Trim, strWert.Trim(), True,
-                                            clsGlobalFunctions.NZ(row("Kategorie"), "").ToString.Trim,
-                                            clsGlobalFunctions.NZ(row("Kriterium_Info"), "").ToString.Trim,
+            intID = PropertyGridEx.Items.Add(BaseClasses.clsGlobalFunctions.NZ(row("Kriterium"), "").ToString.Trim, strWert.Trim(), True,
+                                            BaseClasses.clsGlobalFunctions.NZ(row("Kategorie"), "").ToString.Trim,
+                                            BaseClasses.clsGlobalFunctions.NZ(row("Kriterium_Info"), "").ToString.Trim,
                                             True)
 
             ' EditDetails reads the criterion ID back from this text, e.g. ID 45 is stored as
             ' "45".
-            PropertyGridEx.Items(intID).Description = CStr(clsGlobalFunctions.NZ(row("ID_Zusatzinfo"), 0))
+            PropertyGridEx.Items(intID).Description = CStr(BaseClasses.clsGlobalFunctions.NZ(row("ID_Zusatzinfo"), 0))
 
         Next
         PropertyGridEx.ShowCustomProperties = True
@@ -186,7 +186,7 @@ Public Class Zusatzmodule_Details_Biber
 
         If PropertyGridEx.SelectedGridItem IsNot Nothing AndAlso PropertyGridEx.SelectedGridItem.PropertyDescriptor IsNot Nothing Then
 
-            strWert = CStr(clsGlobalFunctions.NZ(PropertyGridEx.SelectedGridItem.PropertyDescriptor.Description, ""))
+            strWert = CStr(BaseClasses.clsGlobalFunctions.NZ(PropertyGridEx.SelectedGridItem.PropertyDescriptor.Description, ""))
 
             ' The ID stays 0 when no property is selected or its text is not a number.
             If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(strWert) Then

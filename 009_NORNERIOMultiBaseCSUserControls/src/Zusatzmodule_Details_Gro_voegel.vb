@@ -125,7 +125,7 @@ Public Class Zusatzmodule_Details_Großvoegel
         SBSQL = New StringBuilder
         Try
             Select Case _App.Database.DBMS
-                Case eDBMS.Access
+                Case eDBMS.eAccess
                     ' Access requires the first join to be bracketed when a second join follows.
                     ' Other DBMS get no brackets.
                     strSQL_Base = "("
@@ -144,7 +144,7 @@ Public Class Zusatzmodule_Details_Großvoegel
             SBSQL.Append("tblGeometrieZusatzinfo.ID_Zusatzinfo IN (30,31,32,33,34,35,36,37,38,39,53,54,55,56,57,58,59,60)")
 
             Select Case _App.Database.DBMS
-                Case eDBMS.Access
+                Case eDBMS.eAccess
                     SBSQL.Replace("LEFT OUTER JOIN", "LEFT JOIN")
 
             End Select

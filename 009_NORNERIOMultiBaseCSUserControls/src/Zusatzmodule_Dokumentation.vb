@@ -206,7 +206,7 @@ Public Class Zusatzmodule_Dokumentation
                 ' does nothing.
                 If GridGroupingControl.Table.SelectedRecords.Count <> 1 Then Return
 
-                GUID = clsGlobalFunctions.FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(0).Record.GetData.Item("GUID_Ort").ToString)
+                GUID = BaseClasses.clsGlobalFunctions.FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(0).Record.GetData.Item("GUID_Ort").ToString)
 
                 If GUID_Empty(GUID) = True Then Return
 
@@ -215,7 +215,7 @@ Public Class Zusatzmodule_Dokumentation
             Case cMenu_DataGrid_Ort_Show
                 If GridGroupingControl.Table.SelectedRecords.Count <> 1 Then Return
 
-                GUID = clsGlobalFunctions.FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(0).Record.GetData.Item("GUID_Ort").ToString)
+                GUID = BaseClasses.clsGlobalFunctions.FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(0).Record.GetData.Item("GUID_Ort").ToString)
 
                 If GUID_Empty(GUID) = True Then Return
 
@@ -224,7 +224,7 @@ Public Class Zusatzmodule_Dokumentation
             Case cMenu_DataGrid_EditItem
                 If GridGroupingControl.Table.SelectedRecords.Count <> 1 Then Return
 
-                GUID = clsGlobalFunctions.FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(0).Record.GetData.Item("GUID_GeometrieTimeLine").ToString)
+                GUID = BaseClasses.clsGlobalFunctions.FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(0).Record.GetData.Item("GUID_GeometrieTimeLine").ToString)
 
                 If GUID_Empty(GUID) = True Then Return
 
@@ -343,7 +343,7 @@ Public Class Zusatzmodule_Dokumentation
         If IsWriteProtected = True Then Return
 
         ' Uses the first selected record rather than the clicked row.
-        GUID = clsGlobalFunctions.FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(0).Record.GetData.Item("GUID_GeometrieTimeLine").ToString)
+        GUID = BaseClasses.clsGlobalFunctions.FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(0).Record.GetData.Item("GUID_GeometrieTimeLine").ToString)
 
         If GUID_Empty(GUID) = True Then Return
 

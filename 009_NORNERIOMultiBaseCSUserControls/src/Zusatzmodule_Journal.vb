@@ -88,13 +88,13 @@ Public Class Zusatzmodule_Journal
 
                 Select Case ID_JournalTyp
 
-                    Case eOrtJournalType.eGefaehrdungen
+                    Case eOrtJournalType.Gefaehrung
                         _DataTable = _Ort.Gefaehrdungen(AddChildOrte).Tables(0)
 
-                    Case eOrtJournalType.eKonflikte
+                    Case eOrtJournalType.Konflikt
                         _DataTable = _Ort.Konflikte(AddChildOrte).Tables(0)
 
-                    Case eOrtJournalType.eMassnahmen
+                    Case eOrtJournalType.Massnahme
                         _DataTable = _Ort.Massnahmen(AddChildOrte).Tables(0)
 
                 End Select
@@ -275,7 +275,7 @@ Public Class Zusatzmodule_Journal
         If myItem IsNot Nothing Then tag = myItem.Tag
 
         ' Only items whose Tag holds a numeric menu ID are handled. Anything else is ignored.
-        If Not IsNumber(tag) Then Exit Sub
+        If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(tag) Then Exit Sub
 
         Select Case CInt(tag)
 

@@ -103,11 +103,11 @@ Partial Class frmAnzahlSchnelleingabe
         Me.txtAnzahl.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahl.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahl.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahl.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtAnzahl.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahl.ButtonTabStop = False
         Me.txtAnzahl.ButtonToolTip = ""
         Me.txtAnzahl.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.OnlyCursorInList
+        Me.txtAnzahl.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtAnzahl.ContextMenuInt = Nothing
         Me.txtAnzahl.DisplayMember = ""
         Me.txtAnzahl.DisplayText = ""
@@ -144,7 +144,7 @@ Partial Class frmAnzahlSchnelleingabe
         Me.txtAnzahl.TextBackColor = System.Drawing.Color.White
         Me.txtAnzahl.TextColor = System.Drawing.Color.Black
         Me.txtAnzahl.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtAnzahl.Type = NORNERIO.Standard.Controls.Eingabe.eType.Comment
+        Me.txtAnzahl.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahl.Value = ""
         Me.txtAnzahl.ValueMember = ""
         '

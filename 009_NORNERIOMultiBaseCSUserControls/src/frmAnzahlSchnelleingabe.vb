@@ -28,7 +28,7 @@ Public Class frmAnzahlSchnelleingabe
     End Sub
 
     Private Sub ShowHelp()
-        Application.System.ShowHelp(BaseClasses.clsEnums.eHelpContext.HalfYearReport, "Schnelleingabe_Anzahl")
+        Application.System.ShowHelp(BaseClasses.clsEnums.eHelpContext.Eingabe_Beobachtung_erfassen, "Schnelleingabe_Anzahl")
     End Sub
 
     Private Sub FormFooter_HelpButtonClick() Handles FormFooter.HelpButtonClick

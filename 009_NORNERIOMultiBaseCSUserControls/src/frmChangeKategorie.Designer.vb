@@ -67,10 +67,10 @@ Partial Class frmChangeKategorie
         Me.cboNewKategorie.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboNewKategorie.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboNewKategorie.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboNewKategorie.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Pfeil_nieder
+        Me.cboNewKategorie.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboNewKategorie.ButtonTabStop = False
         Me.cboNewKategorie.ButtonToolTip = ""
-        Me.cboNewKategorie.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Keine
+        Me.cboNewKategorie.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboNewKategorie.ContextMenuInt = Nothing
         Me.cboNewKategorie.DisplayText = ""
         Me.cboNewKategorie.EingabeToolTip = ""
@@ -104,7 +104,7 @@ Partial Class frmChangeKategorie
         Me.cboNewKategorie.TextBackColor = System.Drawing.Color.White
         Me.cboNewKategorie.TextColor = System.Drawing.Color.Black
         Me.cboNewKategorie.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboNewKategorie.Type = NORNERIO.Standard.Controls.Eingabe.eType.Werteliste_ComboBox
+        Me.cboNewKategorie.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.cboNewKategorie.Value = ""
         '
         'KryptonHeader1

@@ -97,11 +97,11 @@ Partial Class frmEditDetail
         Me.cboDetailValue.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboDetailValue.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboDetailValue.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboDetailValue.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Eingabe
+        Me.cboDetailValue.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboDetailValue.ButtonTabStop = False
         Me.cboDetailValue.ButtonToolTip = ""
         Me.cboDetailValue.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboDetailValue.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckBoxes
+        Me.cboDetailValue.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboDetailValue.ContextMenuInt = Nothing
         Me.cboDetailValue.DisplayMember = ""
         Me.cboDetailValue.DisplayText = ""
@@ -143,7 +143,7 @@ Partial Class frmEditDetail
         Me.cboDetailValue.TextColor = System.Drawing.Color.Black
         Me.cboDetailValue.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboDetailValue.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.cboDetailValue.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textfeld
+        Me.cboDetailValue.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.cboDetailValue.Value = ""
         Me.cboDetailValue.ValueMember = ""
         '
@@ -155,11 +155,11 @@ Partial Class frmEditDetail
         Me.cboDetailField.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboDetailField.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboDetailField.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboDetailField.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Eingabe
+        Me.cboDetailField.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboDetailField.ButtonTabStop = False
         Me.cboDetailField.ButtonToolTip = ""
         Me.cboDetailField.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboDetailField.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckBoxes
+        Me.cboDetailField.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboDetailField.ContextMenuInt = Nothing
         Me.cboDetailField.DisplayMember = ""
         Me.cboDetailField.DisplayText = ""
@@ -201,7 +201,7 @@ Partial Class frmEditDetail
         Me.cboDetailField.TextColor = System.Drawing.Color.Black
         Me.cboDetailField.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboDetailField.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.cboDetailField.Type = NORNERIO.Standard.Controls.Eingabe.eType.Datenliste
+        Me.cboDetailField.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.cboDetailField.Value = ""
         Me.cboDetailField.ValueMember = ""
         '

@@ -167,7 +167,7 @@ Public Class frmEditDetail
             Me.SuspendLayout()
             cboDetailValue.IsButtonVisible = False
             If Not (Not UID = "-1" AndAlso Not Application.Database.OLEDBConnection Is Nothing) OrElse GUID_Daten_SQL = "" Then
-                cboDetailValue.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textfeld
+                cboDetailValue.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
                 cboDetailValue.Value = ""
                 cboDetailValue.Visible = True
                 txtDetailValue.Visible = False
@@ -183,7 +183,7 @@ Public Class frmEditDetail
                     Case 0, 1
                         txtDetailValue.Visible = False
                         With cboDetailValue
-                            .Type = NORNERIO.Standard.Controls.Eingabe.eType.Textfeld
+                            .Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
                             .AllowedChars = ""
                             .IsButtonVisible = False
                             .Visible = True
@@ -196,7 +196,7 @@ Public Class frmEditDetail
                     Case 3
                         txtDetailValue.Visible = False
                         With cboDetailValue
-                            .Type = NORNERIO.Standard.Controls.Eingabe.eType.Textfeld
+                            .Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
                             .AllowedChars = "0123456789,."
                             .IsButtonVisible = False
                             .Visible = True
@@ -209,7 +209,7 @@ Public Class frmEditDetail
                     Case 5
                         txtDetailValue.Visible = False
                         With cboDetailValue
-                            .Type = NORNERIO.Standard.Controls.Eingabe.eType.Textfeld
+                            .Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
                             .AllowedChars = "0123456789."
                             .IsButtonVisible = True
                             .Visible = True
@@ -222,7 +222,7 @@ Public Class frmEditDetail
                     Case 7
                         txtDetailValue.Visible = False
                         With cboDetailValue
-                            .Type = NORNERIO.Standard.Controls.Eingabe.eType.Textfeld
+                            .Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
                             .AllowedChars = "0123456789:."
                             .IsButtonVisible = False
                             .Visible = True
@@ -235,7 +235,7 @@ Public Class frmEditDetail
                     Case 9
                         txtDetailValue.Visible = False
                         With cboDetailValue
-                            .Type = NORNERIO.Standard.Controls.Eingabe.eType.Liste
+                            .Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
                             .Clear()
                             .AddItem(1, "Ja", "", Nothing)
                             .AddItem(0, "Nein", "", Nothing)
@@ -255,7 +255,7 @@ Public Class frmEditDetail
                     Case 11
                         txtDetailValue.Visible = False
                         With cboDetailValue
-                            .Type = NORNERIO.Standard.Controls.Eingabe.eType.Liste
+                            .Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
                             .SetDataSource(Detail.RefListDataset(True).Tables(0), "ID", "Wert")
                             .AllowedChars = ""
                             .IsButtonVisible = False
@@ -298,10 +298,10 @@ Public Class frmEditDetail
                     .AllowedChars = ""
                     .Visible = True
                     If LIST.Tables(0).Rows.Count = 0 Then
-                        .Type = NORNERIO.Standard.Controls.Eingabe.eType.Textfeld
+                        .Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
                         .Value = ""
                     Else
-                        .Type = NORNERIO.Standard.Controls.Eingabe.eType.Datenliste
+                        .Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
                         .SetDataSource(LIST.Tables(0), "Wert", "Wert")
                         .AllowedChars = ""
                         .Value = ""
@@ -312,7 +312,7 @@ Public Class frmEditDetail
         Catch ex As Exception
             txtDetailValue.Visible = False
             cboDetailValue.Visible = True
-            cboDetailValue.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textfeld
+            cboDetailValue.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
             cboDetailValue.Value = ""
             KryptonHeader.Values.Heading = "Zusatzfeld hinzufügen"
         Finally

@@ -108,7 +108,7 @@ Partial Class frmEditFile
         Me.txtDateRecording.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtDateRecording.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtDateRecording.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtDateRecording.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ebiNone
+        Me.txtDateRecording.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtDateRecording.ButtonImageUser = Nothing
         Me.txtDateRecording.ButtonTabStop = False
         Me.txtDateRecording.ButtonToolTip = "Datum auswählen ..."
@@ -160,7 +160,7 @@ Partial Class frmEditFile
         Me.txtDateRecording.TextColor = System.Drawing.Color.Black
         Me.txtDateRecording.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtDateRecording.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtDateRecording.Type = NORNERIO.Standard.Controls.Eingabe.eType.eDate
+        Me.txtDateRecording.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtDateRecording.Value = ""
         Me.txtDateRecording.ValueMember = ""
         '
@@ -172,7 +172,7 @@ Partial Class frmEditFile
         Me.txtTitel.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtTitel.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtTitel.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtTitel.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ebiNone
+        Me.txtTitel.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtTitel.ButtonImageUser = Nothing
         Me.txtTitel.ButtonTabStop = False
         Me.txtTitel.ButtonToolTip = ""
@@ -224,7 +224,7 @@ Partial Class frmEditFile
         Me.txtTitel.TextColor = System.Drawing.Color.Black
         Me.txtTitel.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtTitel.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtTitel.Type = NORNERIO.Standard.Controls.Eingabe.eType.eText
+        Me.txtTitel.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtTitel.Value = ""
         Me.txtTitel.ValueMember = ""
         '
@@ -236,7 +236,7 @@ Partial Class frmEditFile
         Me.txtAutor.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAutor.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAutor.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAutor.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ebiNone
+        Me.txtAutor.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAutor.ButtonImageUser = Nothing
         Me.txtAutor.ButtonTabStop = False
         Me.txtAutor.ButtonToolTip = ""
@@ -288,7 +288,7 @@ Partial Class frmEditFile
         Me.txtAutor.TextColor = System.Drawing.Color.Black
         Me.txtAutor.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAutor.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAutor.Type = NORNERIO.Standard.Controls.Eingabe.eType.eText
+        Me.txtAutor.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAutor.Value = ""
         Me.txtAutor.ValueMember = ""
         '
@@ -300,7 +300,7 @@ Partial Class frmEditFile
         Me.txtCopyright.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtCopyright.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtCopyright.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtCopyright.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ebiNone
+        Me.txtCopyright.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtCopyright.ButtonImageUser = Nothing
         Me.txtCopyright.ButtonTabStop = False
         Me.txtCopyright.ButtonToolTip = ""
@@ -352,7 +352,7 @@ Partial Class frmEditFile
         Me.txtCopyright.TextColor = System.Drawing.Color.Black
         Me.txtCopyright.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtCopyright.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtCopyright.Type = NORNERIO.Standard.Controls.Eingabe.eType.eText
+        Me.txtCopyright.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtCopyright.Value = ""
         Me.txtCopyright.ValueMember = ""
         '
@@ -364,7 +364,7 @@ Partial Class frmEditFile
         Me.txtFileURL.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtFileURL.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtFileURL.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtFileURL.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ebiNone
+        Me.txtFileURL.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtFileURL.ButtonImageUser = Nothing
         Me.txtFileURL.ButtonTabStop = False
         Me.txtFileURL.ButtonToolTip = ""
@@ -416,7 +416,7 @@ Partial Class frmEditFile
         Me.txtFileURL.TextColor = System.Drawing.Color.Black
         Me.txtFileURL.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtFileURL.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtFileURL.Type = NORNERIO.Standard.Controls.Eingabe.eType.eText
+        Me.txtFileURL.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtFileURL.Value = ""
         Me.txtFileURL.ValueMember = ""
         '
@@ -490,7 +490,7 @@ Partial Class frmEditFile
         Me.txtBemerkung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBemerkung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBemerkung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ebiNone
+        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtBemerkung.ButtonImageUser = Nothing
         Me.txtBemerkung.ButtonTabStop = False
         Me.txtBemerkung.ButtonToolTip = ""
@@ -542,7 +542,7 @@ Partial Class frmEditFile
         Me.txtBemerkung.TextColor = System.Drawing.Color.Black
         Me.txtBemerkung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBemerkung.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.eText
+        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBemerkung.Value = ""
         Me.txtBemerkung.ValueMember = ""
         '
@@ -554,7 +554,7 @@ Partial Class frmEditFile
         Me.txtFilename.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtFilename.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtFilename.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtFilename.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ebiNone
+        Me.txtFilename.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtFilename.ButtonImageUser = Nothing
         Me.txtFilename.ButtonTabStop = False
         Me.txtFilename.ButtonToolTip = ""
@@ -606,7 +606,7 @@ Partial Class frmEditFile
         Me.txtFilename.TextColor = System.Drawing.Color.Black
         Me.txtFilename.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtFilename.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtFilename.Type = NORNERIO.Standard.Controls.Eingabe.eType.eText
+        Me.txtFilename.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtFilename.Value = ""
         Me.txtFilename.ValueMember = ""
         '
@@ -618,7 +618,7 @@ Partial Class frmEditFile
         Me.txtGUIDFile.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtGUIDFile.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtGUIDFile.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtGUIDFile.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ebiNone
+        Me.txtGUIDFile.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtGUIDFile.ButtonImageUser = Nothing
         Me.txtGUIDFile.ButtonTabStop = False
         Me.txtGUIDFile.ButtonToolTip = ""
@@ -670,7 +670,7 @@ Partial Class frmEditFile
         Me.txtGUIDFile.TextColor = System.Drawing.Color.Black
         Me.txtGUIDFile.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtGUIDFile.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtGUIDFile.Type = NORNERIO.Standard.Controls.Eingabe.eType.eText
+        Me.txtGUIDFile.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtGUIDFile.Value = ""
         Me.txtGUIDFile.ValueMember = ""
         '
@@ -695,7 +695,7 @@ Partial Class frmEditFile
         Me.txtAutorOeffentlich.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAutorOeffentlich.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAutorOeffentlich.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAutorOeffentlich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ebiNone
+        Me.txtAutorOeffentlich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAutorOeffentlich.ButtonImageUser = Nothing
         Me.txtAutorOeffentlich.ButtonTabStop = False
         Me.txtAutorOeffentlich.ButtonToolTip = ""
@@ -747,7 +747,7 @@ Partial Class frmEditFile
         Me.txtAutorOeffentlich.TextColor = System.Drawing.Color.Black
         Me.txtAutorOeffentlich.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAutorOeffentlich.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAutorOeffentlich.Type = NORNERIO.Standard.Controls.Eingabe.eType.eText
+        Me.txtAutorOeffentlich.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAutorOeffentlich.Value = ""
         Me.txtAutorOeffentlich.ValueMember = ""
         '
@@ -759,7 +759,7 @@ Partial Class frmEditFile
         Me.txtMotivbeschreibung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtMotivbeschreibung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtMotivbeschreibung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtMotivbeschreibung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ebiNone
+        Me.txtMotivbeschreibung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtMotivbeschreibung.ButtonImageUser = Nothing
         Me.txtMotivbeschreibung.ButtonTabStop = False
         Me.txtMotivbeschreibung.ButtonToolTip = ""
@@ -811,7 +811,7 @@ Partial Class frmEditFile
         Me.txtMotivbeschreibung.TextColor = System.Drawing.Color.Black
         Me.txtMotivbeschreibung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtMotivbeschreibung.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtMotivbeschreibung.Type = NORNERIO.Standard.Controls.Eingabe.eType.eText
+        Me.txtMotivbeschreibung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtMotivbeschreibung.Value = ""
         Me.txtMotivbeschreibung.ValueMember = ""
         '
@@ -823,7 +823,7 @@ Partial Class frmEditFile
         Me.txtAuftragnehmer.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAuftragnehmer.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAuftragnehmer.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAuftragnehmer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ebiNone
+        Me.txtAuftragnehmer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAuftragnehmer.ButtonImageUser = Nothing
         Me.txtAuftragnehmer.ButtonTabStop = False
         Me.txtAuftragnehmer.ButtonToolTip = ""
@@ -875,7 +875,7 @@ Partial Class frmEditFile
         Me.txtAuftragnehmer.TextColor = System.Drawing.Color.Black
         Me.txtAuftragnehmer.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAuftragnehmer.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAuftragnehmer.Type = NORNERIO.Standard.Controls.Eingabe.eType.eText
+        Me.txtAuftragnehmer.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAuftragnehmer.Value = ""
         Me.txtAuftragnehmer.ValueMember = ""
         '

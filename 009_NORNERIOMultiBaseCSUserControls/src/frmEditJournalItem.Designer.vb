@@ -286,11 +286,11 @@ Partial Class frmEditJournalItem
         Me.txtDatumEnde.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtDatumEnde.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtDatumEnde.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtDatumEnde.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Silent
+        Me.txtDatumEnde.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtDatumEnde.ButtonTabStop = False
         Me.txtDatumEnde.ButtonToolTip = "Datum auswählen..."
         Me.txtDatumEnde.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtDatumEnde.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Silent
+        Me.txtDatumEnde.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtDatumEnde.ContextMenuInt = Nothing
         Me.txtDatumEnde.DisplayMember = ""
         Me.txtDatumEnde.DisplayText = ""
@@ -344,11 +344,11 @@ Partial Class frmEditJournalItem
         Me.txtDatum.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtDatum.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtDatum.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtDatum.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Silent
+        Me.txtDatum.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtDatum.ButtonTabStop = False
         Me.txtDatum.ButtonToolTip = "Datum auswählen..."
         Me.txtDatum.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtDatum.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Silent
+        Me.txtDatum.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtDatum.ContextMenuInt = Nothing
         Me.txtDatum.DisplayMember = ""
         Me.txtDatum.DisplayText = ""
@@ -402,11 +402,11 @@ Partial Class frmEditJournalItem
         Me.txtKostenMaßnahme.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtKostenMaßnahme.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtKostenMaßnahme.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtKostenMaßnahme.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Silent
+        Me.txtKostenMaßnahme.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtKostenMaßnahme.ButtonTabStop = False
         Me.txtKostenMaßnahme.ButtonToolTip = ""
         Me.txtKostenMaßnahme.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtKostenMaßnahme.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Silent
+        Me.txtKostenMaßnahme.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtKostenMaßnahme.ContextMenuInt = Nothing
         Me.txtKostenMaßnahme.DisplayMember = ""
         Me.txtKostenMaßnahme.DisplayText = ""
@@ -448,7 +448,7 @@ Partial Class frmEditJournalItem
         Me.txtKostenMaßnahme.TextColor = System.Drawing.Color.Black
         Me.txtKostenMaßnahme.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtKostenMaßnahme.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtKostenMaßnahme.Type = NORNERIO.Standard.Controls.Eingabe.eType.Memo
+        Me.txtKostenMaßnahme.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtKostenMaßnahme.Value = ""
         Me.txtKostenMaßnahme.ValueMember = ""
         '
@@ -461,11 +461,11 @@ Partial Class frmEditJournalItem
         Me.txtBemerkung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBemerkung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBemerkung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Silent
+        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtBemerkung.ButtonTabStop = False
         Me.txtBemerkung.ButtonToolTip = ""
         Me.txtBemerkung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Silent
+        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtBemerkung.ContextMenuInt = Nothing
         Me.txtBemerkung.DisplayMember = ""
         Me.txtBemerkung.DisplayText = ""
@@ -507,7 +507,7 @@ Partial Class frmEditJournalItem
         Me.txtBemerkung.TextColor = System.Drawing.Color.Black
         Me.txtBemerkung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBemerkung.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Memo
+        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBemerkung.Value = ""
         Me.txtBemerkung.ValueMember = ""
         '
@@ -519,11 +519,11 @@ Partial Class frmEditJournalItem
         Me.txtBeschreibung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBeschreibung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBeschreibung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBeschreibung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Silent
+        Me.txtBeschreibung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtBeschreibung.ButtonTabStop = False
         Me.txtBeschreibung.ButtonToolTip = ""
         Me.txtBeschreibung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBeschreibung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Silent
+        Me.txtBeschreibung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtBeschreibung.ContextMenuInt = Nothing
         Me.txtBeschreibung.DisplayMember = ""
         Me.txtBeschreibung.DisplayText = ""
@@ -565,7 +565,7 @@ Partial Class frmEditJournalItem
         Me.txtBeschreibung.TextColor = System.Drawing.Color.Black
         Me.txtBeschreibung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBeschreibung.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtBeschreibung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Memo
+        Me.txtBeschreibung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBeschreibung.Value = ""
         Me.txtBeschreibung.ValueMember = ""
         '

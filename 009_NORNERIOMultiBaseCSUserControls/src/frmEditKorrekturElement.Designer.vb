@@ -118,12 +118,12 @@ Partial Class frmEditKorrekturElement
         Me.txtKorrekturInfo.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtKorrekturInfo.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtKorrekturInfo.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtKorrekturInfo.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Undefined
+        Me.txtKorrekturInfo.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtKorrekturInfo.ButtonImageUser = Nothing
         Me.txtKorrekturInfo.ButtonTabStop = False
         Me.txtKorrekturInfo.ButtonToolTip = ""
         Me.txtKorrekturInfo.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtKorrekturInfo.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Auto
+        Me.txtKorrekturInfo.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtKorrekturInfo.ContextMenuInt = Nothing
         Me.txtKorrekturInfo.DisplayMember = ""
         Me.txtKorrekturInfo.DisplayText = ""
@@ -170,7 +170,7 @@ Partial Class frmEditKorrekturElement
         Me.txtKorrekturInfo.TextColor = System.Drawing.Color.Black
         Me.txtKorrekturInfo.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtKorrekturInfo.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtKorrekturInfo.Type = NORNERIO.Standard.Controls.Eingabe.eType.Undefined
+        Me.txtKorrekturInfo.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtKorrekturInfo.Value = ""
         Me.txtKorrekturInfo.ValueMember = ""
         '
@@ -183,12 +183,12 @@ Partial Class frmEditKorrekturElement
         Me.txtBemerkung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBemerkung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBemerkung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Undefined
+        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtBemerkung.ButtonImageUser = Nothing
         Me.txtBemerkung.ButtonTabStop = False
         Me.txtBemerkung.ButtonToolTip = ""
         Me.txtBemerkung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Auto
+        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtBemerkung.ContextMenuInt = Nothing
         Me.txtBemerkung.DisplayMember = ""
         Me.txtBemerkung.DisplayText = ""
@@ -235,7 +235,7 @@ Partial Class frmEditKorrekturElement
         Me.txtBemerkung.TextColor = System.Drawing.Color.Black
         Me.txtBemerkung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBemerkung.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Undefined
+        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBemerkung.Value = ""
         Me.txtBemerkung.ValueMember = ""
         '
@@ -247,12 +247,12 @@ Partial Class frmEditKorrekturElement
         Me.txtEigentuemer.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtEigentuemer.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtEigentuemer.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtEigentuemer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Undefined
+        Me.txtEigentuemer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtEigentuemer.ButtonImageUser = Nothing
         Me.txtEigentuemer.ButtonTabStop = False
         Me.txtEigentuemer.ButtonToolTip = ""
         Me.txtEigentuemer.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtEigentuemer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Auto
+        Me.txtEigentuemer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtEigentuemer.ContextMenuInt = Nothing
         Me.txtEigentuemer.DisplayMember = ""
         Me.txtEigentuemer.DisplayText = ""
@@ -299,7 +299,7 @@ Partial Class frmEditKorrekturElement
         Me.txtEigentuemer.TextColor = System.Drawing.Color.Black
         Me.txtEigentuemer.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtEigentuemer.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtEigentuemer.Type = NORNERIO.Standard.Controls.Eingabe.eType.Undefined
+        Me.txtEigentuemer.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtEigentuemer.Value = ""
         Me.txtEigentuemer.ValueMember = ""
         '
@@ -311,12 +311,12 @@ Partial Class frmEditKorrekturElement
         Me.txtGUIDKorrekturElement.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtGUIDKorrekturElement.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtGUIDKorrekturElement.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtGUIDKorrekturElement.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Undefined
+        Me.txtGUIDKorrekturElement.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtGUIDKorrekturElement.ButtonImageUser = Nothing
         Me.txtGUIDKorrekturElement.ButtonTabStop = False
         Me.txtGUIDKorrekturElement.ButtonToolTip = ""
         Me.txtGUIDKorrekturElement.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtGUIDKorrekturElement.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Auto
+        Me.txtGUIDKorrekturElement.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtGUIDKorrekturElement.ContextMenuInt = Nothing
         Me.txtGUIDKorrekturElement.DisplayMember = ""
         Me.txtGUIDKorrekturElement.DisplayText = ""
@@ -363,7 +363,7 @@ Partial Class frmEditKorrekturElement
         Me.txtGUIDKorrekturElement.TextColor = System.Drawing.Color.Black
         Me.txtGUIDKorrekturElement.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtGUIDKorrekturElement.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtGUIDKorrekturElement.Type = NORNERIO.Standard.Controls.Eingabe.eType.Undefined
+        Me.txtGUIDKorrekturElement.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtGUIDKorrekturElement.Value = ""
         Me.txtGUIDKorrekturElement.ValueMember = ""
         '

@@ -67,10 +67,10 @@ Partial Class frmEditRegionenData
         Me.txtDatumStart.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtDatumStart.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtDatumStart.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtDatumStart.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.SB_MRU
+        Me.txtDatumStart.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtDatumStart.ButtonTabStop = False
         Me.txtDatumStart.ButtonToolTip = ""
-        Me.txtDatumStart.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.MitMeldung
+        Me.txtDatumStart.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtDatumStart.ContextMenuInt = Nothing
         Me.txtDatumStart.DisplayText = ""
         Me.txtDatumStart.EingabeToolTip = ""
@@ -103,7 +103,7 @@ Partial Class frmEditRegionenData
         Me.txtDatumStart.TextBackColor = System.Drawing.Color.White
         Me.txtDatumStart.TextColor = System.Drawing.Color.Black
         Me.txtDatumStart.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtDatumStart.Type = NORNERIO.Standard.Controls.Eingabe.eType.eDatum
+        Me.txtDatumStart.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtDatumStart.Value = ""
         '
         'KryptonHeader1
@@ -125,10 +125,10 @@ Partial Class frmEditRegionenData
         Me.txtDatumEnde.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtDatumEnde.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtDatumEnde.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtDatumEnde.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.SB_MRU
+        Me.txtDatumEnde.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtDatumEnde.ButtonTabStop = False
         Me.txtDatumEnde.ButtonToolTip = ""
-        Me.txtDatumEnde.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.MitMeldung
+        Me.txtDatumEnde.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtDatumEnde.ContextMenuInt = Nothing
         Me.txtDatumEnde.DisplayText = ""
         Me.txtDatumEnde.EingabeToolTip = ""
@@ -161,7 +161,7 @@ Partial Class frmEditRegionenData
         Me.txtDatumEnde.TextBackColor = System.Drawing.Color.White
         Me.txtDatumEnde.TextColor = System.Drawing.Color.Black
         Me.txtDatumEnde.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtDatumEnde.Type = NORNERIO.Standard.Controls.Eingabe.eType.eDatum
+        Me.txtDatumEnde.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtDatumEnde.Value = ""
         '
         'frmEditRegionenData

@@ -170,11 +170,11 @@ Partial Class frmEditTimeLineItem
         Me.cboTimeLineTyp.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboTimeLineTyp.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboTimeLineTyp.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboTimeLineTyp.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.cboTimeLineTyp.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboTimeLineTyp.ButtonTabStop = False
         Me.cboTimeLineTyp.ButtonToolTip = ""
         Me.cboTimeLineTyp.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboTimeLineTyp.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckedItems
+        Me.cboTimeLineTyp.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboTimeLineTyp.ContextMenuInt = Nothing
         Me.cboTimeLineTyp.DisplayMember = ""
         Me.cboTimeLineTyp.DisplayText = ""
@@ -216,7 +216,7 @@ Partial Class frmEditTimeLineItem
         Me.cboTimeLineTyp.TextColor = System.Drawing.Color.Black
         Me.cboTimeLineTyp.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboTimeLineTyp.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboTimeLineTyp.Type = NORNERIO.Standard.Controls.Eingabe.eType.IntegerZahl
+        Me.cboTimeLineTyp.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.cboTimeLineTyp.Value = ""
         Me.cboTimeLineTyp.ValueMember = ""
         '
@@ -229,11 +229,11 @@ Partial Class frmEditTimeLineItem
         Me.txtBemerkung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBemerkung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBemerkung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtBemerkung.ButtonTabStop = False
         Me.txtBemerkung.ButtonToolTip = ""
         Me.txtBemerkung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckedItems
+        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtBemerkung.ContextMenuInt = Nothing
         Me.txtBemerkung.DisplayMember = ""
         Me.txtBemerkung.DisplayText = ""
@@ -275,7 +275,7 @@ Partial Class frmEditTimeLineItem
         Me.txtBemerkung.TextColor = System.Drawing.Color.Black
         Me.txtBemerkung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBemerkung.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBemerkung.Value = ""
         Me.txtBemerkung.ValueMember = ""
         '
@@ -287,11 +287,11 @@ Partial Class frmEditTimeLineItem
         Me.txtBeschreibung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBeschreibung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBeschreibung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBeschreibung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtBeschreibung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtBeschreibung.ButtonTabStop = False
         Me.txtBeschreibung.ButtonToolTip = ""
         Me.txtBeschreibung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBeschreibung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckedItems
+        Me.txtBeschreibung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtBeschreibung.ContextMenuInt = Nothing
         Me.txtBeschreibung.DisplayMember = ""
         Me.txtBeschreibung.DisplayText = ""
@@ -333,7 +333,7 @@ Partial Class frmEditTimeLineItem
         Me.txtBeschreibung.TextColor = System.Drawing.Color.Black
         Me.txtBeschreibung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBeschreibung.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtBeschreibung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtBeschreibung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBeschreibung.Value = ""
         Me.txtBeschreibung.ValueMember = ""
         '

@@ -19,7 +19,7 @@ Public Class frmEditTimeLineItem
                 ' A cached instance is reused only while it still belongs to the current GUID;
                 ' otherwise a new one is loaded, so changing GUID_GeometrieTimeLine takes effect
                 ' on the next read.
-                If clsGlobalFunctions.GUID_Equal(_OrtTimeLineData.GUID_GeometrieTimeLine, _GUID_GeometrieTimeLine) = False Then
+                If BaseClasses.clsGlobalFunctions.GUID_Equal(_OrtTimeLineData.GUID_GeometrieTimeLine, _GUID_GeometrieTimeLine) = False Then
                     _OrtTimeLineData = New NORNERIO.MultiBaseCS.BaseClasses.clsOrtTimeLineData(_App, _GUID_GeometrieTimeLine)
                 End If
             End If

@@ -39,7 +39,7 @@ Public Class frmFFHAggregation
         ' Zeile 1
         Dim _DataRow As DataRow = _DataTable.NewRow
         With _DataRow
-            .Item("ID_KBS") = Application.NetObjects.Functions.GetIDKBS(clsEnums.eKBSGruppe.ePopulation)
+            .Item("ID_KBS") = Application.NetObjects.Functions.GetIDKBS(clsEnums.eKBSGruppe.Gesamtbewertung_Zustand_Population)
             .Item("Kriterium") = "Gesamtbewertung Zustand Population"
             ' 1, 2 and 3 map to A, B and C. Any other value, including the default 0, shows as
             ' "---".
@@ -59,7 +59,7 @@ Public Class frmFFHAggregation
         ' Zeile 2
         _DataRow = _DataTable.NewRow
         With _DataRow
-            .Item("ID_KBS") = Application.NetObjects.Functions.GetIDKBS(clsEnums.eKBSGruppe.eHabitatqualitaet)
+            .Item("ID_KBS") = Application.NetObjects.Functions.GetIDKBS(clsEnums.eKBSGruppe.Gesamtbewertung_Zustand_Habitat)
             .Item("Kriterium") = "Gesamtbewertung Zustand Habitatqualität"
             Select Case Bewertung_Habitatqualitaet
                 Case 1
@@ -77,7 +77,7 @@ Public Class frmFFHAggregation
         ' Zeile 3
         _DataRow = _DataTable.NewRow
         With _DataRow
-            .Item("ID_KBS") = Application.NetObjects.Functions.GetIDKBS(clsEnums.eKBSGruppe.eBeeintraechtigungen)
+            .Item("ID_KBS") = Application.NetObjects.Functions.GetIDKBS(clsEnums.eKBSGruppe.Gesamtbewertung_Beeinträchtigungen)
             .Item("Kriterium") = "Gesamtbewertung Beeinträchtigungen"
             Select Case Bewertung_Beeintraechtigung
                 Case 1

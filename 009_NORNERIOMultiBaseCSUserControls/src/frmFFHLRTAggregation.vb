@@ -33,7 +33,7 @@ Public Class frmFFHLRTAggregation
         Dim DataRow As DataRow
         DataRow = _DataTable.NewRow()
         With DataRow
-            .Item("ID_KBSLRT") = Application.NetObjects.Functions.GetIDKBSLRT(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eKBSLRTGruppe.Habitatstrukturen)
+            .Item("ID_KBSLRT") = Application.NetObjects.Functions.GetIDKBSLRT(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eKBSLRTGruppe.Gesamtbewertung_Habitatstrukturen)
             .Item("Kriterium") = "Gesamtbewertung Habitatstrukturen"
             ' 1, 2 and 3 map to A, B and C. Any other value, including the default 0, shows as
             ' "---".
@@ -48,7 +48,7 @@ Public Class frmFFHLRTAggregation
 
         DataRow = _DataTable.NewRow()
         With DataRow
-            .Item("ID_KBSLRT") = Application.NetObjects.Functions.GetIDKBSLRT(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eKBSLRTGruppe.Arteninventar)
+            .Item("ID_KBSLRT") = Application.NetObjects.Functions.GetIDKBSLRT(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eKBSLRTGruppe.Gesamtbewertung_Arteninventar)
             .Item("Kriterium") = "Gesamtbewertung Arteninventar"
             Select Case Bewertung_Arteninventar
                 Case 1 : .Item("Bewertung") = "A"
@@ -62,7 +62,7 @@ Public Class frmFFHLRTAggregation
 
         DataRow = _DataTable.NewRow()
         With DataRow
-            .Item("ID_KBSLRT") = Application.NetObjects.Functions.GetIDKBSLRT(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eKBSLRTGruppe.Beeintraechtigungen)
+            .Item("ID_KBSLRT") = Application.NetObjects.Functions.GetIDKBSLRT(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eKBSLRTGruppe.Gesamtbewertung_Beeinträchtigungen)
             .Item("Kriterium") = "Gesamtbewertung Beeinträchtigungen"
             Select Case Bewertung_Beeintraechtigung
                 Case 1 : .Item("Bewertung") = "A"

@@ -98,12 +98,12 @@ Partial Class frmKoordinate
         Me.txtY.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtY.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtY.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtY.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Nothing
+        Me.txtY.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtY.ButtonImageUser = Nothing
         Me.txtY.ButtonTabStop = False
         Me.txtY.ButtonToolTip = ""
         Me.txtY.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtY.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.All
+        Me.txtY.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtY.ContextMenuInt = Nothing
         Me.txtY.DisplayMember = ""
         Me.txtY.DisplayText = ""
@@ -150,7 +150,7 @@ Partial Class frmKoordinate
         Me.txtY.TextColor = System.Drawing.Color.Black
         Me.txtY.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtY.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtY.Type = NORNERIO.Standard.Controls.Eingabe.eType.Standard
+        Me.txtY.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtY.Value = ""
         Me.txtY.ValueMember = ""
         '
@@ -162,12 +162,12 @@ Partial Class frmKoordinate
         Me.txtX.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtX.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtX.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtX.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Nothing
+        Me.txtX.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtX.ButtonImageUser = Nothing
         Me.txtX.ButtonTabStop = False
         Me.txtX.ButtonToolTip = ""
         Me.txtX.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtX.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.All
+        Me.txtX.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtX.ContextMenuInt = Nothing
         Me.txtX.DisplayMember = ""
         Me.txtX.DisplayText = ""
@@ -214,7 +214,7 @@ Partial Class frmKoordinate
         Me.txtX.TextColor = System.Drawing.Color.Black
         Me.txtX.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtX.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtX.Type = NORNERIO.Standard.Controls.Eingabe.eType.Standard
+        Me.txtX.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtX.Value = ""
         Me.txtX.ValueMember = ""
         '

@@ -288,12 +288,12 @@ Partial Class frmKoordinaten
         Me.cboLAEAQuadrant.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboLAEAQuadrant.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboLAEAQuadrant.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboLAEAQuadrant.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Textsuche
+        Me.cboLAEAQuadrant.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboLAEAQuadrant.ButtonImageUser = Nothing
         Me.cboLAEAQuadrant.ButtonTabStop = False
         Me.cboLAEAQuadrant.ButtonToolTip = ""
         Me.cboLAEAQuadrant.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboLAEAQuadrant.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.EntwederOder
+        Me.cboLAEAQuadrant.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboLAEAQuadrant.ContextMenuInt = Nothing
         Me.cboLAEAQuadrant.DisplayMember = ""
         Me.cboLAEAQuadrant.DisplayText = ""
@@ -341,7 +341,7 @@ Partial Class frmKoordinaten
         Me.cboLAEAQuadrant.TextColor = System.Drawing.Color.Black
         Me.cboLAEAQuadrant.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboLAEAQuadrant.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboLAEAQuadrant.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.cboLAEAQuadrant.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboLAEAQuadrant.Value = ""
         Me.cboLAEAQuadrant.ValueMember = ""
         '
@@ -353,12 +353,12 @@ Partial Class frmKoordinaten
         Me.txtLAEARaster.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtLAEARaster.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtLAEARaster.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtLAEARaster.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Textsuche
+        Me.txtLAEARaster.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtLAEARaster.ButtonImageUser = Nothing
         Me.txtLAEARaster.ButtonTabStop = False
         Me.txtLAEARaster.ButtonToolTip = ""
         Me.txtLAEARaster.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtLAEARaster.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.EntwederOder
+        Me.txtLAEARaster.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtLAEARaster.ContextMenuInt = Nothing
         Me.txtLAEARaster.DisplayMember = ""
         Me.txtLAEARaster.DisplayText = ""
@@ -406,7 +406,7 @@ Partial Class frmKoordinaten
         Me.txtLAEARaster.TextColor = System.Drawing.Color.Black
         Me.txtLAEARaster.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtLAEARaster.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtLAEARaster.Type = NORNERIO.Standard.Controls.Eingabe.eType.Nummerisch
+        Me.txtLAEARaster.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtLAEARaster.Value = ""
         Me.txtLAEARaster.ValueMember = ""
         '
@@ -418,12 +418,12 @@ Partial Class frmKoordinaten
         Me.txtLAEAValue.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtLAEAValue.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtLAEAValue.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtLAEAValue.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Textsuche
+        Me.txtLAEAValue.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtLAEAValue.ButtonImageUser = Nothing
         Me.txtLAEAValue.ButtonTabStop = False
         Me.txtLAEAValue.ButtonToolTip = "LAEA Raster anzeigen"
         Me.txtLAEAValue.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtLAEAValue.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.EntwederOder
+        Me.txtLAEAValue.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtLAEAValue.ContextMenuInt = Nothing
         Me.txtLAEAValue.DisplayMember = ""
         Me.txtLAEAValue.DisplayText = ""
@@ -471,7 +471,7 @@ Partial Class frmKoordinaten
         Me.txtLAEAValue.TextColor = System.Drawing.Color.Black
         Me.txtLAEAValue.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtLAEAValue.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtLAEAValue.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.txtLAEAValue.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.txtLAEAValue.Value = ""
         Me.txtLAEAValue.ValueMember = ""
         '
@@ -553,12 +553,12 @@ Partial Class frmKoordinaten
         Me.cboEingabeTyp.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboEingabeTyp.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboEingabeTyp.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboEingabeTyp.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Textsuche
+        Me.cboEingabeTyp.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboEingabeTyp.ButtonImageUser = Nothing
         Me.cboEingabeTyp.ButtonTabStop = False
         Me.cboEingabeTyp.ButtonToolTip = ""
         Me.cboEingabeTyp.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboEingabeTyp.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.EntwederOder
+        Me.cboEingabeTyp.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboEingabeTyp.ContextMenuInt = Nothing
         Me.cboEingabeTyp.DisplayMember = ""
         Me.cboEingabeTyp.DisplayText = ""
@@ -606,7 +606,7 @@ Partial Class frmKoordinaten
         Me.cboEingabeTyp.TextColor = System.Drawing.Color.Black
         Me.cboEingabeTyp.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboEingabeTyp.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboEingabeTyp.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.cboEingabeTyp.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboEingabeTyp.Value = ""
         Me.cboEingabeTyp.ValueMember = ""
         '
@@ -615,7 +615,7 @@ Partial Class frmKoordinaten
         Me.cboEPSG2.AllowedSystems = "4326,4314,4258,4178"
         Me.cboEPSG2.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.cboEPSG2.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.DHDN
+        Me.cboEPSG2.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Geogr_Koordinaten_Bessel_Potsdamer_Datum
         Me.cboEPSG2.IsLabelBold = False
         Me.cboEPSG2.IsLabelVisible = True
         Me.cboEPSG2.Label = "Referenzsystem"
@@ -643,7 +643,7 @@ Partial Class frmKoordinaten
         Me.cboEPSG1.AllowedSystems = ""
         Me.cboEPSG1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.cboEPSG1.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.None
+        Me.cboEPSG1.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Unbekannt
         Me.cboEPSG1.IsLabelBold = False
         Me.cboEPSG1.IsLabelVisible = True
         Me.cboEPSG1.Label = "Referenzsystem"
@@ -663,12 +663,12 @@ Partial Class frmKoordinaten
         Me.txtHochwert.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtHochwert.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtHochwert.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtHochwert.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Textsuche
+        Me.txtHochwert.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtHochwert.ButtonImageUser = Nothing
         Me.txtHochwert.ButtonTabStop = False
         Me.txtHochwert.ButtonToolTip = ""
         Me.txtHochwert.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtHochwert.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.EntwederOder
+        Me.txtHochwert.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtHochwert.ContextMenuInt = Nothing
         Me.txtHochwert.DisplayMember = ""
         Me.txtHochwert.DisplayText = ""
@@ -716,7 +716,7 @@ Partial Class frmKoordinaten
         Me.txtHochwert.TextColor = System.Drawing.Color.Black
         Me.txtHochwert.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtHochwert.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtHochwert.Type = NORNERIO.Standard.Controls.Eingabe.eType.Nummerisch
+        Me.txtHochwert.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtHochwert.Value = ""
         Me.txtHochwert.ValueMember = ""
         '
@@ -728,12 +728,12 @@ Partial Class frmKoordinaten
         Me.txtRechtswert.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtRechtswert.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtRechtswert.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtRechtswert.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Textsuche
+        Me.txtRechtswert.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtRechtswert.ButtonImageUser = Nothing
         Me.txtRechtswert.ButtonTabStop = False
         Me.txtRechtswert.ButtonToolTip = ""
         Me.txtRechtswert.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtRechtswert.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.EntwederOder
+        Me.txtRechtswert.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtRechtswert.ContextMenuInt = Nothing
         Me.txtRechtswert.DisplayMember = ""
         Me.txtRechtswert.DisplayText = ""
@@ -781,7 +781,7 @@ Partial Class frmKoordinaten
         Me.txtRechtswert.TextColor = System.Drawing.Color.Black
         Me.txtRechtswert.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtRechtswert.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtRechtswert.Type = NORNERIO.Standard.Controls.Eingabe.eType.Nummerisch
+        Me.txtRechtswert.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtRechtswert.Value = ""
         Me.txtRechtswert.ValueMember = ""
         '
@@ -831,12 +831,12 @@ Partial Class frmKoordinaten
         Me.txtTK25Mattfeld.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtTK25Mattfeld.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtTK25Mattfeld.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtTK25Mattfeld.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Textsuche
+        Me.txtTK25Mattfeld.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtTK25Mattfeld.ButtonImageUser = Nothing
         Me.txtTK25Mattfeld.ButtonTabStop = False
         Me.txtTK25Mattfeld.ButtonToolTip = ""
         Me.txtTK25Mattfeld.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtTK25Mattfeld.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.EntwederOder
+        Me.txtTK25Mattfeld.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtTK25Mattfeld.ContextMenuInt = Nothing
         Me.txtTK25Mattfeld.DisplayMember = ""
         Me.txtTK25Mattfeld.DisplayText = ""
@@ -884,7 +884,7 @@ Partial Class frmKoordinaten
         Me.txtTK25Mattfeld.TextColor = System.Drawing.Color.Black
         Me.txtTK25Mattfeld.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtTK25Mattfeld.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtTK25Mattfeld.Type = NORNERIO.Standard.Controls.Eingabe.eType.Nummerisch
+        Me.txtTK25Mattfeld.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtTK25Mattfeld.Value = ""
         Me.txtTK25Mattfeld.ValueMember = ""
         '
@@ -921,12 +921,12 @@ Partial Class frmKoordinaten
         Me.txtTK25Raster.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtTK25Raster.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtTK25Raster.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtTK25Raster.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Textsuche
+        Me.txtTK25Raster.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtTK25Raster.ButtonImageUser = Nothing
         Me.txtTK25Raster.ButtonTabStop = False
         Me.txtTK25Raster.ButtonToolTip = ""
         Me.txtTK25Raster.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtTK25Raster.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.EntwederOder
+        Me.txtTK25Raster.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtTK25Raster.ContextMenuInt = Nothing
         Me.txtTK25Raster.DisplayMember = ""
         Me.txtTK25Raster.DisplayText = ""
@@ -974,7 +974,7 @@ Partial Class frmKoordinaten
         Me.txtTK25Raster.TextColor = System.Drawing.Color.Black
         Me.txtTK25Raster.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtTK25Raster.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtTK25Raster.Type = NORNERIO.Standard.Controls.Eingabe.eType.Nummerisch
+        Me.txtTK25Raster.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtTK25Raster.Value = ""
         Me.txtTK25Raster.ValueMember = ""
         '
@@ -984,12 +984,12 @@ Partial Class frmKoordinaten
         Me.cboTK25MinutenRaster.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboTK25MinutenRaster.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboTK25MinutenRaster.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboTK25MinutenRaster.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Textsuche
+        Me.cboTK25MinutenRaster.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboTK25MinutenRaster.ButtonImageUser = Nothing
         Me.cboTK25MinutenRaster.ButtonTabStop = False
         Me.cboTK25MinutenRaster.ButtonToolTip = ""
         Me.cboTK25MinutenRaster.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboTK25MinutenRaster.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.EntwederOder
+        Me.cboTK25MinutenRaster.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboTK25MinutenRaster.ContextMenuInt = Nothing
         Me.cboTK25MinutenRaster.DisplayMember = ""
         Me.cboTK25MinutenRaster.DisplayText = ""
@@ -1037,7 +1037,7 @@ Partial Class frmKoordinaten
         Me.cboTK25MinutenRaster.TextColor = System.Drawing.Color.Black
         Me.cboTK25MinutenRaster.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboTK25MinutenRaster.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboTK25MinutenRaster.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.cboTK25MinutenRaster.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboTK25MinutenRaster.Value = ""
         Me.cboTK25MinutenRaster.ValueMember = ""
         '
@@ -1049,12 +1049,12 @@ Partial Class frmKoordinaten
         Me.cboTK25MTBQ.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboTK25MTBQ.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboTK25MTBQ.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboTK25MTBQ.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Textsuche
+        Me.cboTK25MTBQ.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboTK25MTBQ.ButtonImageUser = Nothing
         Me.cboTK25MTBQ.ButtonTabStop = False
         Me.cboTK25MTBQ.ButtonToolTip = ""
         Me.cboTK25MTBQ.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboTK25MTBQ.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.EntwederOder
+        Me.cboTK25MTBQ.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboTK25MTBQ.ContextMenuInt = Nothing
         Me.cboTK25MTBQ.DisplayMember = ""
         Me.cboTK25MTBQ.DisplayText = ""
@@ -1102,7 +1102,7 @@ Partial Class frmKoordinaten
         Me.cboTK25MTBQ.TextColor = System.Drawing.Color.Black
         Me.cboTK25MTBQ.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboTK25MTBQ.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboTK25MTBQ.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.cboTK25MTBQ.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboTK25MTBQ.Value = ""
         Me.cboTK25MTBQ.ValueMember = ""
         '
@@ -1128,12 +1128,12 @@ Partial Class frmKoordinaten
         Me.cboTK25MinutenrasterMTBQ.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboTK25MinutenrasterMTBQ.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboTK25MinutenrasterMTBQ.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboTK25MinutenrasterMTBQ.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Textsuche
+        Me.cboTK25MinutenrasterMTBQ.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboTK25MinutenrasterMTBQ.ButtonImageUser = Nothing
         Me.cboTK25MinutenrasterMTBQ.ButtonTabStop = False
         Me.cboTK25MinutenrasterMTBQ.ButtonToolTip = ""
         Me.cboTK25MinutenrasterMTBQ.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboTK25MinutenrasterMTBQ.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.EntwederOder
+        Me.cboTK25MinutenrasterMTBQ.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboTK25MinutenrasterMTBQ.ContextMenuInt = Nothing
         Me.cboTK25MinutenrasterMTBQ.DisplayMember = ""
         Me.cboTK25MinutenrasterMTBQ.DisplayText = ""
@@ -1181,7 +1181,7 @@ Partial Class frmKoordinaten
         Me.cboTK25MinutenrasterMTBQ.TextColor = System.Drawing.Color.Black
         Me.cboTK25MinutenrasterMTBQ.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboTK25MinutenrasterMTBQ.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboTK25MinutenrasterMTBQ.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.cboTK25MinutenrasterMTBQ.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboTK25MinutenrasterMTBQ.Value = ""
         Me.cboTK25MinutenrasterMTBQ.ValueMember = ""
         '
@@ -1191,12 +1191,12 @@ Partial Class frmKoordinaten
         Me.cboTK25MinutenRasterModus.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboTK25MinutenRasterModus.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboTK25MinutenRasterModus.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboTK25MinutenRasterModus.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Textsuche
+        Me.cboTK25MinutenRasterModus.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboTK25MinutenRasterModus.ButtonImageUser = Nothing
         Me.cboTK25MinutenRasterModus.ButtonTabStop = False
         Me.cboTK25MinutenRasterModus.ButtonToolTip = ""
         Me.cboTK25MinutenRasterModus.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboTK25MinutenRasterModus.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.EntwederOder
+        Me.cboTK25MinutenRasterModus.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboTK25MinutenRasterModus.ContextMenuInt = Nothing
         Me.cboTK25MinutenRasterModus.DisplayMember = ""
         Me.cboTK25MinutenRasterModus.DisplayText = ""
@@ -1244,7 +1244,7 @@ Partial Class frmKoordinaten
         Me.cboTK25MinutenRasterModus.TextColor = System.Drawing.Color.Black
         Me.cboTK25MinutenRasterModus.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboTK25MinutenRasterModus.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboTK25MinutenRasterModus.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.cboTK25MinutenRasterModus.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboTK25MinutenRasterModus.Value = ""
         Me.cboTK25MinutenRasterModus.ValueMember = ""
         '
@@ -1256,12 +1256,12 @@ Partial Class frmKoordinaten
         Me.txtTK25MTB.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtTK25MTB.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtTK25MTB.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtTK25MTB.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Textsuche
+        Me.txtTK25MTB.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtTK25MTB.ButtonImageUser = Nothing
         Me.txtTK25MTB.ButtonTabStop = False
         Me.txtTK25MTB.ButtonToolTip = "Messtischblätter anzeigen"
         Me.txtTK25MTB.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtTK25MTB.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.EntwederOder
+        Me.txtTK25MTB.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtTK25MTB.ContextMenuInt = Nothing
         Me.txtTK25MTB.DisplayMember = ""
         Me.txtTK25MTB.DisplayText = ""
@@ -1309,7 +1309,7 @@ Partial Class frmKoordinaten
         Me.txtTK25MTB.TextColor = System.Drawing.Color.Black
         Me.txtTK25MTB.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtTK25MTB.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtTK25MTB.Type = NORNERIO.Standard.Controls.Eingabe.eType.Nummerisch
+        Me.txtTK25MTB.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtTK25MTB.Value = ""
         Me.txtTK25MTB.ValueMember = ""
         '
@@ -1334,12 +1334,12 @@ Partial Class frmKoordinaten
         Me.txtMTB.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtMTB.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtMTB.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtMTB.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Textsuche
+        Me.txtMTB.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtMTB.ButtonImageUser = Nothing
         Me.txtMTB.ButtonTabStop = False
         Me.txtMTB.ButtonToolTip = ""
         Me.txtMTB.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtMTB.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.EntwederOder
+        Me.txtMTB.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtMTB.ContextMenuInt = Nothing
         Me.txtMTB.DisplayMember = ""
         Me.txtMTB.DisplayText = ""
@@ -1387,7 +1387,7 @@ Partial Class frmKoordinaten
         Me.txtMTB.TextColor = System.Drawing.Color.Black
         Me.txtMTB.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtMTB.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtMTB.Type = NORNERIO.Standard.Controls.Eingabe.eType.Nummerisch
+        Me.txtMTB.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtMTB.Value = ""
         Me.txtMTB.ValueMember = ""
         '
@@ -1399,12 +1399,12 @@ Partial Class frmKoordinaten
         Me.txtRaster.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtRaster.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtRaster.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtRaster.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Textsuche
+        Me.txtRaster.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtRaster.ButtonImageUser = Nothing
         Me.txtRaster.ButtonTabStop = False
         Me.txtRaster.ButtonToolTip = ""
         Me.txtRaster.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtRaster.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.EntwederOder
+        Me.txtRaster.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtRaster.ContextMenuInt = Nothing
         Me.txtRaster.DisplayMember = ""
         Me.txtRaster.DisplayText = ""
@@ -1452,7 +1452,7 @@ Partial Class frmKoordinaten
         Me.txtRaster.TextColor = System.Drawing.Color.Black
         Me.txtRaster.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtRaster.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtRaster.Type = NORNERIO.Standard.Controls.Eingabe.eType.Nummerisch
+        Me.txtRaster.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtRaster.Value = ""
         Me.txtRaster.ValueMember = ""
         '
@@ -1464,12 +1464,12 @@ Partial Class frmKoordinaten
         Me.Eingabe1.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.Eingabe1.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.Eingabe1.BackGroundColor = System.Drawing.Color.Empty
-        Me.Eingabe1.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Textsuche
+        Me.Eingabe1.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.Eingabe1.ButtonImageUser = Nothing
         Me.Eingabe1.ButtonTabStop = False
         Me.Eingabe1.ButtonToolTip = ""
         Me.Eingabe1.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.Eingabe1.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.EntwederOder
+        Me.Eingabe1.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.Eingabe1.ContextMenuInt = Nothing
         Me.Eingabe1.DisplayMember = ""
         Me.Eingabe1.DisplayText = ""
@@ -1517,7 +1517,7 @@ Partial Class frmKoordinaten
         Me.Eingabe1.TextColor = System.Drawing.Color.Black
         Me.Eingabe1.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.Eingabe1.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.Eingabe1.Type = NORNERIO.Standard.Controls.Eingabe.eType.Nummerisch
+        Me.Eingabe1.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.Eingabe1.Value = ""
         Me.Eingabe1.ValueMember = ""
         '
@@ -1529,12 +1529,12 @@ Partial Class frmKoordinaten
         Me.Eingabe3.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.Eingabe3.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.Eingabe3.BackGroundColor = System.Drawing.Color.Empty
-        Me.Eingabe3.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Textsuche
+        Me.Eingabe3.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.Eingabe3.ButtonImageUser = Nothing
         Me.Eingabe3.ButtonTabStop = False
         Me.Eingabe3.ButtonToolTip = ""
         Me.Eingabe3.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.Eingabe3.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.EntwederOder
+        Me.Eingabe3.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.Eingabe3.ContextMenuInt = Nothing
         Me.Eingabe3.DisplayMember = ""
         Me.Eingabe3.DisplayText = ""
@@ -1582,7 +1582,7 @@ Partial Class frmKoordinaten
         Me.Eingabe3.TextColor = System.Drawing.Color.Black
         Me.Eingabe3.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.Eingabe3.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.Eingabe3.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.Eingabe3.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.Eingabe3.Value = ""
         Me.Eingabe3.ValueMember = ""
         '
@@ -1594,12 +1594,12 @@ Partial Class frmKoordinaten
         Me.Eingabe2.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.Eingabe2.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.Eingabe2.BackGroundColor = System.Drawing.Color.Empty
-        Me.Eingabe2.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Textsuche
+        Me.Eingabe2.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.Eingabe2.ButtonImageUser = Nothing
         Me.Eingabe2.ButtonTabStop = False
         Me.Eingabe2.ButtonToolTip = ""
         Me.Eingabe2.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.Eingabe2.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.EntwederOder
+        Me.Eingabe2.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.Eingabe2.ContextMenuInt = Nothing
         Me.Eingabe2.DisplayMember = ""
         Me.Eingabe2.DisplayText = ""
@@ -1647,7 +1647,7 @@ Partial Class frmKoordinaten
         Me.Eingabe2.TextColor = System.Drawing.Color.Black
         Me.Eingabe2.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.Eingabe2.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.Eingabe2.Type = NORNERIO.Standard.Controls.Eingabe.eType.Nummerisch
+        Me.Eingabe2.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.Eingabe2.Value = ""
         Me.Eingabe2.ValueMember = ""
         '

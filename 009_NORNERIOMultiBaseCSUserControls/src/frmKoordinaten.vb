@@ -108,13 +108,9 @@ Partial Public Class frmKoordinaten
 
     Private _System As clsCoordinateSystem
 
-    Private Property Fundpunkt As clsFundpunkt
 
     ' Koordinate in WGS84
-    Private Property xWGS84 As Double
-    Private Property yWGS84 As Double
 
-    Private Property Raster As String
 
 
 #End Region

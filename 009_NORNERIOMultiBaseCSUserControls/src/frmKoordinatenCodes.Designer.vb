@@ -104,11 +104,11 @@ Partial Class frmKoordinatenCodes
         Me.txtKoordinaten.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtKoordinaten.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtKoordinaten.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtKoordinaten.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtKoordinaten.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtKoordinaten.ButtonTabStop = False
         Me.txtKoordinaten.ButtonToolTip = ""
         Me.txtKoordinaten.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtKoordinaten.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.LruAndSorted
+        Me.txtKoordinaten.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtKoordinaten.ContextMenuInt = Nothing
         Me.txtKoordinaten.DisplayMember = ""
         Me.txtKoordinaten.DisplayText = ""
@@ -150,7 +150,7 @@ Partial Class frmKoordinatenCodes
         Me.txtKoordinaten.TextColor = System.Drawing.Color.Black
         Me.txtKoordinaten.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtKoordinaten.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtKoordinaten.Type = NORNERIO.Standard.Controls.Eingabe.eType._String
+        Me.txtKoordinaten.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtKoordinaten.Value = ""
         Me.txtKoordinaten.ValueMember = ""
         '
@@ -162,11 +162,11 @@ Partial Class frmKoordinatenCodes
         Me.txtWert.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtWert.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtWert.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtWert.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtWert.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtWert.ButtonTabStop = False
         Me.txtWert.ButtonToolTip = ""
         Me.txtWert.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtWert.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.LruAndSorted
+        Me.txtWert.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtWert.ContextMenuInt = Nothing
         Me.txtWert.DisplayMember = ""
         Me.txtWert.DisplayText = ""
@@ -208,7 +208,7 @@ Partial Class frmKoordinatenCodes
         Me.txtWert.TextColor = System.Drawing.Color.Black
         Me.txtWert.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtWert.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtWert.Type = NORNERIO.Standard.Controls.Eingabe.eType._String
+        Me.txtWert.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtWert.Value = ""
         Me.txtWert.ValueMember = ""
         '
@@ -220,11 +220,11 @@ Partial Class frmKoordinatenCodes
         Me.cboSystem.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboSystem.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboSystem.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboSystem.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.cboSystem.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboSystem.ButtonTabStop = False
         Me.cboSystem.ButtonToolTip = ""
         Me.cboSystem.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboSystem.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.LruAndSorted
+        Me.cboSystem.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboSystem.ContextMenuInt = Nothing
         Me.cboSystem.DisplayMember = ""
         Me.cboSystem.DisplayText = ""
@@ -266,7 +266,7 @@ Partial Class frmKoordinatenCodes
         Me.cboSystem.TextColor = System.Drawing.Color.Black
         Me.cboSystem.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboSystem.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.cboSystem.Type = NORNERIO.Standard.Controls.Eingabe.eType._CboBox
+        Me.cboSystem.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.cboSystem.Value = ""
         Me.cboSystem.ValueMember = ""
         '

@@ -127,7 +127,7 @@ Partial Class frmLockedItems
         Me.SimpleFilterBar.ShowFieldSelector = True
         Me.SimpleFilterBar.Size = New System.Drawing.Size(727, 95)
         Me.SimpleFilterBar.TabIndex = 11
-        Me.SimpleFilterBar.WildCardModus = NORNERIO.Standard.Controls.SimpleFilterBar.eWildCardModus.FreeTextLeft
+        Me.SimpleFilterBar.WildCardModus = NORNERIO.Standard.Controls.SimpleFilterBar.eWildCardModus.VornUndHinten
         '
         'ImageListIcons
         '
@@ -162,11 +162,11 @@ Partial Class frmLockedItems
         Me.cboEntity.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboEntity.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboEntity.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboEntity.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Leer
+        Me.cboEntity.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboEntity.ButtonTabStop = False
         Me.cboEntity.ButtonToolTip = ""
         Me.cboEntity.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboEntity.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Linear
+        Me.cboEntity.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboEntity.ContextMenuInt = Nothing
         Me.cboEntity.DisplayMember = ""
         Me.cboEntity.DisplayText = ""
@@ -204,7 +204,7 @@ Partial Class frmLockedItems
         Me.cboEntity.TextBackColor = System.Drawing.Color.White
         Me.cboEntity.TextColor = System.Drawing.Color.Black
         Me.cboEntity.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboEntity.Type = NORNERIO.Standard.Controls.Eingabe.eType.Boolean
+        Me.cboEntity.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.cboEntity.Value = ""
         Me.cboEntity.ValueMember = ""
         '

@@ -607,7 +607,7 @@ Partial Public Class frmMap
 
                 For Each objItem As ToolStripItem In _ContextMenuKartentypen.Items
 
-                    clsGlobalFunctions.SetMenuItemChecked(_ContextMenuKartentypen, objItem.Name, objItem.Tag = _WMS_Gruppe)
+                    BaseClasses.clsGlobalFunctions.SetMenuItemChecked(_ContextMenuKartentypen, objItem.Name, objItem.Tag = _WMS_Gruppe)
 
                 Next
 

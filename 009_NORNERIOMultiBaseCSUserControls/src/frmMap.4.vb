@@ -463,12 +463,12 @@ Partial Public Class frmMap
             sPointExtentDiffX = _App.NetObjects.Registry.Get34uFormSetting(Application.Version.AppTitle, cRegistryName, "Map_LastPointExtentDiffX", cPointExtentDiffX)
             sPointExtentDiffY = _App.NetObjects.Registry.Get34uFormSetting(Application.Version.AppTitle, cRegistryName, "Map_LastPointExtentDiffY", cPointExtentDiffY)
 
-            If clsGlobalFunctions.IsNumber(sPointExtentDiffX) Then
+            If BaseClasses.clsGlobalFunctions.IsNumber(sPointExtentDiffX) Then
                 PointExtentDiffX = CDbl(sPointExtentDiffX)
             Else
                 PointExtentDiffX = cPointExtentDiffX
             End If
-            If clsGlobalFunctions.IsNumber(sPointExtentDiffY) Then
+            If BaseClasses.clsGlobalFunctions.IsNumber(sPointExtentDiffY) Then
                 PointExtentDiffY = CDbl(sPointExtentDiffY)
             Else
                 PointExtentDiffY = cPointExtentDiffY
@@ -559,7 +559,7 @@ Partial Public Class frmMap
         End If
 
 
-        clsFunctions.UpdateRectToMap(Extent, Map.Width, Map.Height)
+        BaseClasses.clsFunctions.UpdateRectToMap(Extent, Map.Width, Map.Height)
 
         ' The image limit is read from the options on every call, so changes apply to the next
         ' load.

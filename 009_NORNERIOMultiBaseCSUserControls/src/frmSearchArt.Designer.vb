@@ -123,12 +123,12 @@ Partial Class frmSearchArt
         Me.txtSuchwert.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtSuchwert.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtSuchwert.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtSuchwert.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Undefined
+        Me.txtSuchwert.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtSuchwert.ButtonImageUser = Nothing
         Me.txtSuchwert.ButtonTabStop = False
         Me.txtSuchwert.ButtonToolTip = ""
         Me.txtSuchwert.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtSuchwert.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.AsInt_MethodExact
+        Me.txtSuchwert.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtSuchwert.ContextMenuInt = Nothing
         Me.txtSuchwert.DisplayMember = ""
         Me.txtSuchwert.DisplayText = ""
@@ -170,7 +170,7 @@ Partial Class frmSearchArt
         Me.txtSuchwert.TextColor = System.Drawing.Color.Black
         Me.txtSuchwert.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtSuchwert.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtSuchwert.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textfeld
+        Me.txtSuchwert.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtSuchwert.Value = ""
         Me.txtSuchwert.ValueMember = ""
         '
@@ -182,12 +182,12 @@ Partial Class frmSearchArt
         Me.cboArtenTyp.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboArtenTyp.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboArtenTyp.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboArtenTyp.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Undefined
+        Me.cboArtenTyp.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboArtenTyp.ButtonImageUser = Nothing
         Me.cboArtenTyp.ButtonTabStop = False
         Me.cboArtenTyp.ButtonToolTip = ""
         Me.cboArtenTyp.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboArtenTyp.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.AsInt_MethodExact
+        Me.cboArtenTyp.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboArtenTyp.ContextMenuInt = Nothing
         Me.cboArtenTyp.DisplayMember = ""
         Me.cboArtenTyp.DisplayText = ""
@@ -229,7 +229,7 @@ Partial Class frmSearchArt
         Me.cboArtenTyp.TextColor = System.Drawing.Color.Black
         Me.cboArtenTyp.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboArtenTyp.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboArtenTyp.Type = NORNERIO.Standard.Controls.Eingabe.eType.Combobox
+        Me.cboArtenTyp.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboArtenTyp.Value = ""
         Me.cboArtenTyp.ValueMember = ""
         '
@@ -259,7 +259,7 @@ Partial Class frmSearchArt
         Me.lstArten.ColumnMinWidth = 100
         Me.lstArten.Dock = System.Windows.Forms.DockStyle.Fill
         Me.lstArten.ExcludeColumns = CType(resources.GetObject("lstArten.ExcludeColumns"), System.Collections.Generic.List(Of String))
-        Me.lstArten.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.AutoVerstecken
+        Me.lstArten.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.Simple
         Me.lstArten.InternContextmenuOnHeaders_Enabled = False
         Me.lstArten.InternContextmenuOnHeaders_ShowColumnSchema = False
         Me.lstArten.InternContextmenuOnHeaders_ShowColumnSelector = False
@@ -279,8 +279,8 @@ Partial Class frmSearchArt
         Me.lstArten.IsUseGridLines = False
         Me.lstArten.IsUseInternColumnRemove = False
         Me.lstArten.IsUseInternColumnSelection = False
-        Me.lstArten.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont._8pt
-        Me.lstArten.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize._16x16
+        Me.lstArten.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.MicrosoftSansSerif
+        Me.lstArten.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.Small
         Me.lstArten.Location = New System.Drawing.Point(0, 0)
         Me.lstArten.MaxRowsFilterBar = 50000
         Me.lstArten.MultiSelect = True
@@ -288,7 +288,7 @@ Partial Class frmSearchArt
         Me.lstArten.RegistryName = ""
         Me.lstArten.RegistryType = ""
         Me.lstArten.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(221, Byte), Integer), CType(CType(252, Byte), Integer))
-        Me.lstArten.ShowCurrentCellBorderBehavior = Syncfusion.Windows.Forms.Grid.GridShowCurrentCellBorder.VisibleAlways
+        Me.lstArten.ShowCurrentCellBorderBehavior = Syncfusion.Windows.Forms.Grid.GridShowCurrentCellBorder.AlwaysVisible
         Me.lstArten.Size = New System.Drawing.Size(803, 254)
         Me.lstArten.StandardColumns = CType(resources.GetObject("lstArten.StandardColumns"), System.Collections.Generic.List(Of String))
         Me.lstArten.TabIndex = 1
@@ -355,12 +355,12 @@ Partial Class frmSearchArt
         Me.cboKategorie.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboKategorie.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboKategorie.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboKategorie.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Undefined
+        Me.cboKategorie.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboKategorie.ButtonImageUser = Nothing
         Me.cboKategorie.ButtonTabStop = False
         Me.cboKategorie.ButtonToolTip = ""
         Me.cboKategorie.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboKategorie.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.AsInt_MethodExact
+        Me.cboKategorie.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboKategorie.ContextMenuInt = Nothing
         Me.cboKategorie.DisplayMember = ""
         Me.cboKategorie.DisplayText = ""
@@ -402,7 +402,7 @@ Partial Class frmSearchArt
         Me.cboKategorie.TextColor = System.Drawing.Color.Black
         Me.cboKategorie.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboKategorie.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboKategorie.Type = NORNERIO.Standard.Controls.Eingabe.eType.Combobox
+        Me.cboKategorie.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboKategorie.Value = ""
         Me.cboKategorie.ValueMember = ""
         '

@@ -217,7 +217,7 @@ Partial Class frmSearchArtWithTree
         Me.lstArten.Dock = System.Windows.Forms.DockStyle.Fill
         Me.lstArten.ExcludeColumns = CType(resources.GetObject("lstArten.ExcludeColumns"), System.Collections.Generic.List(Of String))
         Me.lstArten.ExportFileName = ""
-        Me.lstArten.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.Advanced
+        Me.lstArten.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.Simple
         Me.lstArten.InternContextmenuOnHeaders_Enabled = False
         Me.lstArten.InternContextmenuOnHeaders_ShowColumnSchema = False
         Me.lstArten.InternContextmenuOnHeaders_ShowColumnSelector = False
@@ -237,8 +237,8 @@ Partial Class frmSearchArtWithTree
         Me.lstArten.IsUseGridLines = False
         Me.lstArten.IsUseInternColumnRemove = False
         Me.lstArten.IsUseInternColumnSelection = False
-        Me.lstArten.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.Standard
-        Me.lstArten.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.Standard
+        Me.lstArten.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.MicrosoftSansSerif
+        Me.lstArten.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.Medium
         Me.lstArten.Location = New System.Drawing.Point(0, 0)
         Me.lstArten.MaxRowsFilterBar = 50000
         Me.lstArten.MultiSelect = True
@@ -313,12 +313,12 @@ Partial Class frmSearchArtWithTree
         Me.txtSuchwert.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtSuchwert.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtSuchwert.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtSuchwert.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtSuchwert.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtSuchwert.ButtonImageUser = Nothing
         Me.txtSuchwert.ButtonTabStop = False
         Me.txtSuchwert.ButtonToolTip = ""
         Me.txtSuchwert.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtSuchwert.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Clear
+        Me.txtSuchwert.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtSuchwert.ContextMenuInt = Nothing
         Me.txtSuchwert.DisplayMember = ""
         Me.txtSuchwert.DisplayText = ""
@@ -360,7 +360,7 @@ Partial Class frmSearchArtWithTree
         Me.txtSuchwert.TextColor = System.Drawing.Color.Black
         Me.txtSuchwert.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtSuchwert.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtSuchwert.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtSuchwert.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtSuchwert.Value = ""
         Me.txtSuchwert.ValueMember = ""
         '
@@ -372,12 +372,12 @@ Partial Class frmSearchArtWithTree
         Me.cboArtenTyp.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboArtenTyp.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboArtenTyp.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboArtenTyp.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.cboArtenTyp.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboArtenTyp.ButtonImageUser = Nothing
         Me.cboArtenTyp.ButtonTabStop = False
         Me.cboArtenTyp.ButtonToolTip = ""
         Me.cboArtenTyp.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboArtenTyp.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Clear
+        Me.cboArtenTyp.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboArtenTyp.ContextMenuInt = Nothing
         Me.cboArtenTyp.DisplayMember = ""
         Me.cboArtenTyp.DisplayText = ""
@@ -419,7 +419,7 @@ Partial Class frmSearchArtWithTree
         Me.cboArtenTyp.TextColor = System.Drawing.Color.Black
         Me.cboArtenTyp.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboArtenTyp.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboArtenTyp.Type = NORNERIO.Standard.Controls.Eingabe.eType.Combobox
+        Me.cboArtenTyp.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboArtenTyp.Value = ""
         Me.cboArtenTyp.ValueMember = ""
         '
@@ -509,12 +509,12 @@ Partial Class frmSearchArtWithTree
         Me.cboKategorie.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboKategorie.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboKategorie.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboKategorie.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.cboKategorie.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboKategorie.ButtonImageUser = Nothing
         Me.cboKategorie.ButtonTabStop = False
         Me.cboKategorie.ButtonToolTip = ""
         Me.cboKategorie.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboKategorie.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Clear
+        Me.cboKategorie.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboKategorie.ContextMenuInt = Nothing
         Me.cboKategorie.DisplayMember = ""
         Me.cboKategorie.DisplayText = ""
@@ -556,7 +556,7 @@ Partial Class frmSearchArtWithTree
         Me.cboKategorie.TextColor = System.Drawing.Color.Black
         Me.cboKategorie.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboKategorie.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboKategorie.Type = NORNERIO.Standard.Controls.Eingabe.eType.Combobox
+        Me.cboKategorie.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboKategorie.Value = ""
         Me.cboKategorie.ValueMember = ""
         '

@@ -496,7 +496,7 @@ Public Class frmSearchArtWithTree
             ' Every read calls StdDataTable with the category that cboKategorie holds at that
             ' moment and with Filter_Basis. Callers therefore see the data of the currently
             ' selected category.
-            Return Application.NetObjects.ComboBoxDatasets.StdDataTable(Application.NetObjects.ComboBoxDatasets.GetArtenComboDatasetTyp(CType(CInt(cboKategorie.Value), eKategorie)), False, 0, eAddInType.None, Me.Filter_Basis, "")
+            Return Application.NetObjects.ComboBoxDatasets.StdDataTable(Application.NetObjects.ComboBoxDatasets.GetArtenComboDatasetTyp(CType(CInt(cboKategorie.Value), eKategorie)), False, 0, eAddInType.Unbekannt, Me.Filter_Basis, "")
         End Get
     End Property
 
@@ -647,7 +647,7 @@ Public Class frmSearchArtWithTree
         If sTemp.Trim <> "" Then
             ' A purely numeric entry is taken as an exact ID_Art match instead of a text search
             ' over the name and code columns.
-            If IsNumber(sTemp) Then
+            If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(sTemp) Then
                 sbFilter.Append("(ID_Art=" & sTemp & ")")
             Else
                 Dim sLike As String = EscapeLikeValue(sTemp)
@@ -686,7 +686,7 @@ Public Class frmSearchArtWithTree
 
         'Artentyp filterung
         sTemp = cboArtenTyp.Value
-        If IsNumber(sTemp) Then
+        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(sTemp) Then
             ' An Artentyp value of 0 adds no restriction, and neither does a non-numeric value.
             If CInt(sTemp) <> 0 Then
                 'ID_ArtenTyp = 0 = zusammengefaßt
@@ -856,7 +856,7 @@ Public Class frmSearchArtWithTree
                         iIndex = .Items.Add("Artentyp", sText, True, Chr(iSort) & ": Einordnung", "Artentyp der Art", True)
 
                         sText = NZ(oArtdata(0).Item("ID_TaxaStatus"), 0)
-                        If IsNumber(sText) Then
+                        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(sText) Then
                             Select Case CInt(sText)
                                 Case 0 : sText = "gültiges Taxon"
                                 Case 2 : sText = "Synonym"
@@ -1273,7 +1273,7 @@ Public Class frmSearchArtWithTree
         If Not i Is Nothing Then o = i.Tag
 
         'Der zu startende Step ist nun in o
-        If Not IsNumber(o) Then Exit Sub
+        If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(o) Then Exit Sub
 
         Select Case CInt(o)
             ' This acts only with exactly one selected record that has a SystemCode and a numeric
@@ -1286,7 +1286,7 @@ Public Class frmSearchArtWithTree
 
                 sTemp1 = sTemp
                 sTemp = NZ(lstArten.Table.SelectedRecords(0).Record.Item(lstArten.Column_DataBaseFieldName("ID_Art")), "")
-                If Not IsNumber(sTemp) Then Exit Sub
+                If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(sTemp) Then Exit Sub
                 iTemp = CInt(sTemp)
 
                 ' The view is switched first so the tree exists for the current category. GotoArt
@@ -1680,7 +1680,7 @@ Public Class frmSearchArtWithTree
 
         ' Non-numeric ID values are skipped. SystemCodes are taken as they are.
         For Each s As String In lstArten.SelectedValuesList("ID_Art")
-            If Not IsNumber(s) Then Continue For
+            If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(s) Then Continue For
             Selected_ID_Arts.Add(CInt(s))
         Next
 
@@ -1765,7 +1765,7 @@ Public Class frmSearchArtWithTree
         Select Case sField
             Case FirstVisibleField
                 sKey = NZ(CType(oRecord, Record).Item(lstArten.Column_DataBaseFieldName("ID_Kategorie")), 0)
-                If IsNumber(sKey) Then
+                If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(sKey) Then
                     Select Case CInt(sKey)
                         Case eKategorie.Vorkommen
                             sKey = NZ(CType(oRecord, Record).Item(lstArten.Column_DataBaseFieldName("ID_AddIn")), 0)

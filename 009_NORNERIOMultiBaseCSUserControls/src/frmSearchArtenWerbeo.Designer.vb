@@ -129,11 +129,11 @@ Partial Class frmSearchArtenWerbeo
         Me.txtSuchwert.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtSuchwert.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtSuchwert.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtSuchwert.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Search_16
+        Me.txtSuchwert.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtSuchwert.ButtonTabStop = False
         Me.txtSuchwert.ButtonToolTip = "Taxa suchen"
         Me.txtSuchwert.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtSuchwert.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Strict
+        Me.txtSuchwert.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtSuchwert.ContextMenuInt = Nothing
         Me.txtSuchwert.DisplayMember = ""
         Me.txtSuchwert.DisplayText = ""
@@ -175,7 +175,7 @@ Partial Class frmSearchArtenWerbeo
         Me.txtSuchwert.TextColor = System.Drawing.Color.Black
         Me.txtSuchwert.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtSuchwert.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtSuchwert.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtSuchwert.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtSuchwert.Value = ""
         Me.txtSuchwert.ValueMember = ""
         '

@@ -172,7 +172,7 @@ Partial Public Class frmSearchOrte
         End Get
         Set(Value As Integer)
             ' Only a real change marks the data for reloading; the flag is not cleared here.
-            If Not clsGlobalFunctions.Is_Equal(Filter_ID_Ortstyp, Value) Then _MustRefresh = True
+            If Not BaseClasses.clsGlobalFunctions.Is_Equal(Filter_ID_Ortstyp, Value) Then _MustRefresh = True
             _Filter_ID_Ortstyp = Value
         End Set
     End Property
@@ -182,7 +182,7 @@ Partial Public Class frmSearchOrte
             Return _Filter_Ortstyp_Enabled
         End Get
         Set(Value As Boolean)
-            If Not clsGlobalFunctions.Is_Equal(Filter_Ortstyp_Enabled, Value) Then _MustRefresh = True
+            If Not BaseClasses.clsGlobalFunctions.Is_Equal(Filter_Ortstyp_Enabled, Value) Then _MustRefresh = True
             _Filter_Ortstyp_Enabled = Value
             ' The type combo box follows the flag, so the user cannot change the type while the
             ' filter is disabled.

@@ -251,7 +251,7 @@ Partial Public Class frmSearchOrte
       .ValueMember = _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.ID_Ortstyp)
       ' Display and value members are set on both sides of the DataSource assignment. Keep both
       ' pairs if this order changes.
-      .DataSource = _App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.ID_Ortstyp, True, 0, BaseClasses.clsEnums.eAddInType.None, "", "")
+      .DataSource = _App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.ID_Ortstyp, True, 0, BaseClasses.clsEnums.eAddInType.Unbekannt, "", "")
       .DisplayMember = _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.ID_Ortstyp)
       .ValueMember = _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.ID_Ortstyp)
       .SelectedValue = 0

@@ -37,16 +37,16 @@ Partial Public Class frmSearchOrte
             If ID_Ortstyp > 0 Then
                 If Not Filter_ID_Ortstyp_Force Then ID_Ortstyp = Me.Filter_ID_Ortstypen(0)
             End If
-            cboOrtstyp.DataSource = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Ortstyp, True, 0, clsEnums.eAddInType.Undefined, "(" & sb_Ortstyp_Filter.ToString & ")")
+            cboOrtstyp.DataSource = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Ortstypen, True, 0, clsEnums.eAddInType.Undefined, "(" & sb_Ortstyp_Filter.ToString & ")")
         Else
-            cboOrtstyp.DataSource = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Ortstyp, True)
+            cboOrtstyp.DataSource = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Ortstypen, True)
         End If
         ' The adjusted value is written back before the combo is bound, so the property and the
         ' selection agree.
         Filter_ID_Ortstyp = ID_Ortstyp
 
-        cboOrtstyp.DisplayMember = _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Ortstyp)
-        cboOrtstyp.ValueMember = _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Ortstyp)
+        cboOrtstyp.DisplayMember = _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Ortstypen)
+        cboOrtstyp.ValueMember = _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Ortstypen)
         cboOrtstyp.SelectedValue = ID_Ortstyp
 
         ' The column list below is built from _Datatable as it stands after this reload.
@@ -392,7 +392,7 @@ Partial Public Class frmSearchOrte
                         End If
                     ElseIf aColumnProperty = System.Type.GetType("System.String").FullName Then
                         Select Case _App.Database.DBMS
-                            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.PostgreSQL, NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLServer
+                            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                                 If sb_SQLMerker.ToString.Trim = "" Then
                                     ' UPPER on both sides makes the match case-insensitive on
                                     ' these two systems. Single quotes are doubled, so O'Hara
@@ -433,7 +433,7 @@ Partial Public Class frmSearchOrte
                 End If
             ElseIf aColumnProperty = System.Type.GetType("System.String").FullName Then
                 Select Case _App.Database.DBMS
-                    Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.PostgreSQL, NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLServer
+                    Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                         sb_SQLMerker.Append("UPPER([" & strColumnName & "]) LIKE UPPER('%" & Filter_Suchtext.Trim.Replace("'", "''") & "%')")
                     Case Else
                         sb_SQLMerker.Append("[" & strColumnName & "] LIKE '%" & Filter_Suchtext.Trim.Replace("'", "''") & "%'")
@@ -481,7 +481,7 @@ Partial Public Class frmSearchOrte
         ' PostgreSQL does not quote names with square brackets, so any brackets left after the
         ' mapping above are dropped and the names stay bare. Other systems keep the brackets.
         Select Case _App.Database.DBMS
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.PostgreSQL
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                 sb_SQLMerker.Replace("[", "")
                 sb_SQLMerker.Replace("]", "")
 

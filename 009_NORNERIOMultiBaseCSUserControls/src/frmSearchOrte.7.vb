@@ -189,7 +189,7 @@ Partial Public Class frmSearchOrte
 
         Dim d_WGS84, r_WGS84 As Double
 
-        Dim Coords As clsFunctions.udtCoords
+        Dim Coords As BaseClasses.clsFunctions.udtCoords
 
         ' Column names match without regard to case. Both the x and y columns convert the same
         ' WGS84 pair through GetCoords; each column shows only its own part of the result.

@@ -168,12 +168,12 @@ Partial Class frmSearchOrte
         Me.cboBuffer.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboBuffer.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboBuffer.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboBuffer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Search
+        Me.cboBuffer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboBuffer.ButtonImageUser = Nothing
         Me.cboBuffer.ButtonTabStop = False
         Me.cboBuffer.ButtonToolTip = ""
         Me.cboBuffer.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboBuffer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ValueWithText
+        Me.cboBuffer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboBuffer.ContextMenuInt = Nothing
         Me.cboBuffer.DisplayMember = ""
         Me.cboBuffer.DisplayText = ""
@@ -220,7 +220,7 @@ Partial Class frmSearchOrte
         Me.cboBuffer.TextColor = System.Drawing.Color.Black
         Me.cboBuffer.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboBuffer.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.cboBuffer.Type = NORNERIO.Standard.Controls.Eingabe.eType.eTAKT
+        Me.cboBuffer.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.cboBuffer.Value = ""
         Me.cboBuffer.ValueMember = ""
         '
@@ -232,12 +232,12 @@ Partial Class frmSearchOrte
         Me.txtSpatialQuery.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtSpatialQuery.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtSpatialQuery.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtSpatialQuery.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Search
+        Me.txtSpatialQuery.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtSpatialQuery.ButtonImageUser = Nothing
         Me.txtSpatialQuery.ButtonTabStop = False
         Me.txtSpatialQuery.ButtonToolTip = ""
         Me.txtSpatialQuery.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtSpatialQuery.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ValueWithText
+        Me.txtSpatialQuery.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtSpatialQuery.ContextMenuInt = Nothing
         Me.txtSpatialQuery.DisplayMember = ""
         Me.txtSpatialQuery.DisplayText = ""
@@ -284,7 +284,7 @@ Partial Class frmSearchOrte
         Me.txtSpatialQuery.TextColor = System.Drawing.Color.Black
         Me.txtSpatialQuery.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtSpatialQuery.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtSpatialQuery.Type = NORNERIO.Standard.Controls.Eingabe.eType.eText
+        Me.txtSpatialQuery.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtSpatialQuery.Value = ""
         Me.txtSpatialQuery.ValueMember = ""
         '
@@ -504,7 +504,7 @@ Partial Class frmSearchOrte
         Me.GridGroupingControl.ColumnMinWidth = 80
         Me.GridGroupingControl.Dock = System.Windows.Forms.DockStyle.Fill
         Me.GridGroupingControl.ExcludeColumns = CType(resources.GetObject("GridGroupingControl.ExcludeColumns"), System.Collections.Generic.List(Of String))
-        Me.GridGroupingControl.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.FilterAndSearchVisible
+        Me.GridGroupingControl.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.Simple
         Me.GridGroupingControl.HeaderTextColor = System.Drawing.Color.Black
         Me.GridGroupingControl.InternContextmenuOnHeaders_Enabled = False
         Me.GridGroupingControl.InternContextmenuOnHeaders_ShowColumnSchema = False
@@ -525,8 +525,8 @@ Partial Class frmSearchOrte
         Me.GridGroupingControl.IsUseGridLines = False
         Me.GridGroupingControl.IsUseInternColumnRemove = False
         Me.GridGroupingControl.IsUseInternColumnSelection = False
-        Me.GridGroupingControl.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.Normal
-        Me.GridGroupingControl.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.Standard
+        Me.GridGroupingControl.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.MicrosoftSansSerif
+        Me.GridGroupingControl.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.Medium
         Me.GridGroupingControl.Location = New System.Drawing.Point(0, 0)
         Me.GridGroupingControl.MaxRowsFilterBar = 50000
         Me.GridGroupingControl.MultiSelect = True
@@ -535,7 +535,7 @@ Partial Class frmSearchOrte
         Me.GridGroupingControl.RegistryType = ""
         Me.GridGroupingControl.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(221, Byte), Integer), CType(CType(252, Byte), Integer))
         Me.GridGroupingControl.SelectionTextColor = System.Drawing.Color.Black
-        Me.GridGroupingControl.ShowCurrentCellBorderBehavior = Syncfusion.Windows.Forms.Grid.GridShowCurrentCellBorder.GridSetting
+        Me.GridGroupingControl.ShowCurrentCellBorderBehavior = Syncfusion.Windows.Forms.Grid.GridShowCurrentCellBorder.WhenGridActive
         Me.GridGroupingControl.Size = New System.Drawing.Size(121, 120)
         Me.GridGroupingControl.StandardColumns = CType(resources.GetObject("GridGroupingControl.StandardColumns"), System.Collections.Generic.List(Of String))
         Me.GridGroupingControl.TabIndex = 8

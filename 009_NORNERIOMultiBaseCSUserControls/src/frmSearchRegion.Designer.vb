@@ -108,7 +108,7 @@ Partial Class frmSearchRegion
         Me.lstRegionen.ColumnMinWidth = 100
         Me.lstRegionen.Dock = System.Windows.Forms.DockStyle.Fill
         Me.lstRegionen.ExcludeColumns = CType(resources.GetObject("lstRegionen.ExcludeColumns"), System.Collections.Generic.List(Of String))
-        Me.lstRegionen.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.FilterCells
+        Me.lstRegionen.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.Simple
         Me.lstRegionen.InternContextmenuOnHeaders_Enabled = False
         Me.lstRegionen.InternContextmenuOnHeaders_ShowColumnSchema = False
         Me.lstRegionen.InternContextmenuOnHeaders_ShowColumnSelector = False
@@ -128,8 +128,8 @@ Partial Class frmSearchRegion
         Me.lstRegionen.IsUseGridLines = False
         Me.lstRegionen.IsUseInternColumnRemove = False
         Me.lstRegionen.IsUseInternColumnSelection = False
-        Me.lstRegionen.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.Font_1
-        Me.lstRegionen.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.Normal
+        Me.lstRegionen.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.MicrosoftSansSerif
+        Me.lstRegionen.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.Medium
         Me.lstRegionen.Location = New System.Drawing.Point(0, 0)
         Me.lstRegionen.MaxRowsFilterBar = 50000
         Me.lstRegionen.MultiSelect = True
@@ -137,7 +137,7 @@ Partial Class frmSearchRegion
         Me.lstRegionen.RegistryName = ""
         Me.lstRegionen.RegistryType = ""
         Me.lstRegionen.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(221, Byte), Integer), CType(CType(252, Byte), Integer))
-        Me.lstRegionen.ShowCurrentCellBorderBehavior = Syncfusion.Windows.Forms.Grid.GridShowCurrentCellBorder.LineSimple
+        Me.lstRegionen.ShowCurrentCellBorderBehavior = Syncfusion.Windows.Forms.Grid.GridShowCurrentCellBorder.WhenGridActive
         Me.lstRegionen.Size = New System.Drawing.Size(803, 378)
         Me.lstRegionen.StandardColumns = CType(resources.GetObject("lstRegionen.StandardColumns"), System.Collections.Generic.List(Of String))
         Me.lstRegionen.TabIndex = 1
@@ -193,11 +193,11 @@ Partial Class frmSearchRegion
         Me.txtSuchwert.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtSuchwert.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtSuchwert.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtSuchwert.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.DropDown
+        Me.txtSuchwert.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtSuchwert.ButtonTabStop = False
         Me.txtSuchwert.ButtonToolTip = ""
         Me.txtSuchwert.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtSuchwert.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Value
+        Me.txtSuchwert.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtSuchwert.ContextMenuInt = Nothing
         Me.txtSuchwert.DisplayMember = ""
         Me.txtSuchwert.DisplayText = ""
@@ -236,7 +236,7 @@ Partial Class frmSearchRegion
         Me.txtSuchwert.TextBackColor = System.Drawing.Color.White
         Me.txtSuchwert.TextColor = System.Drawing.Color.Black
         Me.txtSuchwert.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtSuchwert.Type = NORNERIO.Standard.Controls.Eingabe.eType.Suchbegriff
+        Me.txtSuchwert.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtSuchwert.Value = ""
         Me.txtSuchwert.ValueMember = ""
         '
@@ -248,11 +248,11 @@ Partial Class frmSearchRegion
         Me.cboRegionenTyp.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboRegionenTyp.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboRegionenTyp.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboRegionenTyp.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.DropDown
+        Me.cboRegionenTyp.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboRegionenTyp.ButtonTabStop = False
         Me.cboRegionenTyp.ButtonToolTip = ""
         Me.cboRegionenTyp.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboRegionenTyp.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Value
+        Me.cboRegionenTyp.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboRegionenTyp.ContextMenuInt = Nothing
         Me.cboRegionenTyp.DisplayMember = ""
         Me.cboRegionenTyp.DisplayText = ""
@@ -291,7 +291,7 @@ Partial Class frmSearchRegion
         Me.cboRegionenTyp.TextBackColor = System.Drawing.Color.White
         Me.cboRegionenTyp.TextColor = System.Drawing.Color.Black
         Me.cboRegionenTyp.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboRegionenTyp.Type = NORNERIO.Standard.Controls.Eingabe.eType.KombinationsfeldMitDB
+        Me.cboRegionenTyp.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.cboRegionenTyp.Value = ""
         Me.cboRegionenTyp.ValueMember = ""
         '

@@ -176,7 +176,7 @@ Public Class frmSearchRegion
         Dim sAS As String = ""
 
         Select Case Application.Database.DBMS
-            Case Standard.BaseClasses.Enums.eDBMS.SQLServer
+            Case Standard.BaseClasses.Enums.eDBMS.eSQLServer
                 'ok
             Case Else
                 'Fall "FROM tblRegionen Parent_1" geht nicht
@@ -528,7 +528,7 @@ Public Class frmSearchRegion
     Private Sub FillCombos()
         With Me.cboRegionenTyp
             .Clear()
-            .SetDataSource(Me.Application.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Regiontypen, True, 0, clsEnums.eAddInType.None, "", ""), CStr(Me.Application.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Regiontypen)), CStr(Me.Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Regiontypen)))
+            .SetDataSource(Me.Application.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Regiontypen, True, 0, clsEnums.eAddInType.Unbekannt, "", ""), CStr(Me.Application.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Regiontypen)), CStr(Me.Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Regiontypen)))
             .Value = CStr(0)
         End With
     End Sub

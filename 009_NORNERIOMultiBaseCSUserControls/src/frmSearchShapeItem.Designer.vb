@@ -137,12 +137,12 @@ Partial Class frmSearchShapeItem
         Me.txtShapeFile.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtShapeFile.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtShapeFile.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtShapeFile.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.DreiPunkte
+        Me.txtShapeFile.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtShapeFile.ButtonImageUser = Nothing
         Me.txtShapeFile.ButtonTabStop = false
         Me.txtShapeFile.ButtonToolTip = "Shape Datei öffnen ..."
         Me.txtShapeFile.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtShapeFile.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.AsDisplayString
+        Me.txtShapeFile.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtShapeFile.ContextMenuInt = Nothing
         Me.txtShapeFile.DisplayMember = ""
         Me.txtShapeFile.DisplayText = ""
@@ -189,7 +189,7 @@ Partial Class frmSearchShapeItem
         Me.txtShapeFile.TextColor = System.Drawing.Color.Black
         Me.txtShapeFile.TextReadOnlyBackColor = System.Drawing.Color.White
         Me.txtShapeFile.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtShapeFile.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtShapeFile.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtShapeFile.Value = ""
         Me.txtShapeFile.ValueMember = ""
         '
@@ -200,12 +200,12 @@ Partial Class frmSearchShapeItem
         Me.txtLayerName.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtLayerName.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtLayerName.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtLayerName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.DreiPunkte
+        Me.txtLayerName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtLayerName.ButtonImageUser = Nothing
         Me.txtLayerName.ButtonTabStop = false
         Me.txtLayerName.ButtonToolTip = ""
         Me.txtLayerName.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtLayerName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.AsDisplayString
+        Me.txtLayerName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtLayerName.ContextMenuInt = Nothing
         Me.txtLayerName.DisplayMember = ""
         Me.txtLayerName.DisplayText = ""
@@ -252,7 +252,7 @@ Partial Class frmSearchShapeItem
         Me.txtLayerName.TextColor = System.Drawing.Color.Black
         Me.txtLayerName.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer))
         Me.txtLayerName.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtLayerName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Combo
+        Me.txtLayerName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtLayerName.Value = ""
         Me.txtLayerName.ValueMember = ""
         '
@@ -263,12 +263,12 @@ Partial Class frmSearchShapeItem
         Me.txtShapeField.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtShapeField.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtShapeField.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtShapeField.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.DreiPunkte
+        Me.txtShapeField.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtShapeField.ButtonImageUser = Nothing
         Me.txtShapeField.ButtonTabStop = false
         Me.txtShapeField.ButtonToolTip = ""
         Me.txtShapeField.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtShapeField.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.AsDisplayString
+        Me.txtShapeField.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtShapeField.ContextMenuInt = Nothing
         Me.txtShapeField.DisplayMember = ""
         Me.txtShapeField.DisplayText = ""
@@ -315,7 +315,7 @@ Partial Class frmSearchShapeItem
         Me.txtShapeField.TextColor = System.Drawing.Color.Black
         Me.txtShapeField.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer))
         Me.txtShapeField.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtShapeField.Type = NORNERIO.Standard.Controls.Eingabe.eType.Combo
+        Me.txtShapeField.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtShapeField.Value = ""
         Me.txtShapeField.ValueMember = ""
         '
@@ -326,12 +326,12 @@ Partial Class frmSearchShapeItem
         Me.txtFieldValue.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtFieldValue.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtFieldValue.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtFieldValue.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.DreiPunkte
+        Me.txtFieldValue.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtFieldValue.ButtonImageUser = Nothing
         Me.txtFieldValue.ButtonTabStop = false
         Me.txtFieldValue.ButtonToolTip = ""
         Me.txtFieldValue.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtFieldValue.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.AsDisplayString
+        Me.txtFieldValue.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtFieldValue.ContextMenuInt = Nothing
         Me.txtFieldValue.DisplayMember = ""
         Me.txtFieldValue.DisplayText = ""
@@ -378,7 +378,7 @@ Partial Class frmSearchShapeItem
         Me.txtFieldValue.TextColor = System.Drawing.Color.Black
         Me.txtFieldValue.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer), CType(CType(248,Byte),Integer))
         Me.txtFieldValue.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtFieldValue.Type = NORNERIO.Standard.Controls.Eingabe.eType.Combo
+        Me.txtFieldValue.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtFieldValue.Value = ""
         Me.txtFieldValue.ValueMember = ""
         '

@@ -102,11 +102,11 @@ Partial Class frmSearchSpatialParent
         Me.cboKnotenTyp.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboKnotenTyp.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboKnotenTyp.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboKnotenTyp.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.dot_OpenDialog
+        Me.cboKnotenTyp.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.cboKnotenTyp.ButtonTabStop = False
         Me.cboKnotenTyp.ButtonToolTip = ""
         Me.cboKnotenTyp.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboKnotenTyp.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.None
+        Me.cboKnotenTyp.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboKnotenTyp.ContextMenuInt = Nothing
         Me.cboKnotenTyp.DisplayMember = ""
         Me.cboKnotenTyp.DisplayText = ""
@@ -148,7 +148,7 @@ Partial Class frmSearchSpatialParent
         Me.cboKnotenTyp.TextColor = System.Drawing.Color.Black
         Me.cboKnotenTyp.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboKnotenTyp.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboKnotenTyp.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBoxStandard
+        Me.cboKnotenTyp.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboKnotenTyp.Value = ""
         Me.cboKnotenTyp.ValueMember = ""
         '
@@ -160,11 +160,11 @@ Partial Class frmSearchSpatialParent
         Me.cboPfad.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboPfad.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboPfad.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboPfad.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.dot_OpenDialog
+        Me.cboPfad.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.cboPfad.ButtonTabStop = False
         Me.cboPfad.ButtonToolTip = ""
         Me.cboPfad.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboPfad.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.None
+        Me.cboPfad.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboPfad.ContextMenuInt = Nothing
         Me.cboPfad.DisplayMember = ""
         Me.cboPfad.DisplayText = ""
@@ -206,7 +206,7 @@ Partial Class frmSearchSpatialParent
         Me.cboPfad.TextColor = System.Drawing.Color.Black
         Me.cboPfad.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboPfad.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboPfad.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBoxStandard
+        Me.cboPfad.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboPfad.Value = ""
         Me.cboPfad.ValueMember = ""
         '
@@ -218,11 +218,11 @@ Partial Class frmSearchSpatialParent
         Me.cboOrtstyp.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboOrtstyp.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboOrtstyp.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboOrtstyp.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.dot_OpenDialog
+        Me.cboOrtstyp.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.cboOrtstyp.ButtonTabStop = False
         Me.cboOrtstyp.ButtonToolTip = ""
         Me.cboOrtstyp.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboOrtstyp.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.None
+        Me.cboOrtstyp.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboOrtstyp.ContextMenuInt = Nothing
         Me.cboOrtstyp.DisplayMember = ""
         Me.cboOrtstyp.DisplayText = ""
@@ -264,7 +264,7 @@ Partial Class frmSearchSpatialParent
         Me.cboOrtstyp.TextColor = System.Drawing.Color.Black
         Me.cboOrtstyp.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboOrtstyp.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboOrtstyp.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBoxStandard
+        Me.cboOrtstyp.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboOrtstyp.Value = ""
         Me.cboOrtstyp.ValueMember = ""
         '
@@ -276,11 +276,11 @@ Partial Class frmSearchSpatialParent
         Me.cboSelectModus.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboSelectModus.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboSelectModus.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboSelectModus.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.dot_OpenDialog
+        Me.cboSelectModus.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.cboSelectModus.ButtonTabStop = False
         Me.cboSelectModus.ButtonToolTip = ""
         Me.cboSelectModus.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboSelectModus.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.None
+        Me.cboSelectModus.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboSelectModus.ContextMenuInt = Nothing
         Me.cboSelectModus.DisplayMember = ""
         Me.cboSelectModus.DisplayText = ""
@@ -322,7 +322,7 @@ Partial Class frmSearchSpatialParent
         Me.cboSelectModus.TextColor = System.Drawing.Color.Black
         Me.cboSelectModus.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboSelectModus.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboSelectModus.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBoxStandard
+        Me.cboSelectModus.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboSelectModus.Value = ""
         Me.cboSelectModus.ValueMember = ""
         '

@@ -52,7 +52,7 @@ Public Class frmSearchSpatialParent
         Get
             ' An empty or non-numeric selection gives 0, which is also the default restored when
             ' nothing was saved.
-            If clsGlobalFunctions.IsNumber(cboOrtstyp.Value) = False Then
+            If BaseClasses.clsGlobalFunctions.IsNumber(cboOrtstyp.Value) = False Then
                 Return 0
             Else
                 Return cboOrtstyp.Value
@@ -88,9 +88,9 @@ Public Class frmSearchSpatialParent
     Private Sub InitForm()
         If Application Is Nothing Then Exit Sub
 
-        cboOrtstyp.SetDataSource(Application.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Ortstyp, True),
-                                Application.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Ortstyp),
-                                Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Ortstyp))
+        cboOrtstyp.SetDataSource(Application.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Ortstypen, True),
+                                Application.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Ortstypen),
+                                Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Ortstypen))
 
         ' The lists are filled before the saved values are set below.
         With cboPfad

@@ -95,7 +95,7 @@ Partial Class frmSearchSpatialParentResult
         Me.GridGroupingControl.ColumnMinWidth = 100
         Me.GridGroupingControl.Dock = System.Windows.Forms.DockStyle.Fill
         Me.GridGroupingControl.ExcludeColumns = CType(resources.GetObject("GridGroupingControl.ExcludeColumns"), System.Collections.Generic.List(Of String))
-        Me.GridGroupingControl.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.Textfilter
+        Me.GridGroupingControl.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.Simple
         Me.GridGroupingControl.InternContextmenuOnHeaders_Enabled = False
         Me.GridGroupingControl.InternContextmenuOnHeaders_ShowColumnSchema = False
         Me.GridGroupingControl.InternContextmenuOnHeaders_ShowColumnSelector = False
@@ -115,8 +115,8 @@ Partial Class frmSearchSpatialParentResult
         Me.GridGroupingControl.IsUseGridLines = False
         Me.GridGroupingControl.IsUseInternColumnRemove = False
         Me.GridGroupingControl.IsUseInternColumnSelection = False
-        Me.GridGroupingControl.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.Verdana
-        Me.GridGroupingControl.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.Size8
+        Me.GridGroupingControl.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.MicrosoftSansSerif
+        Me.GridGroupingControl.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.Medium
         Me.GridGroupingControl.Location = New System.Drawing.Point(0, 0)
         Me.GridGroupingControl.MaxRowsFilterBar = 50000
         Me.GridGroupingControl.MultiSelect = True

@@ -175,7 +175,7 @@ Public Class frmSearchSpatialParentResult
             If tmp.Length > 0 Then Call tmp.Append(",")
 
             ' A null value becomes "" before it is formatted for the database connection.
-            Call tmp.Append(clsGlobalFunctions.FormatGUID(clsGlobalFunctions.NZ(s, ""), Application.Database.OLEDBConnection))
+            Call tmp.Append(BaseClasses.clsGlobalFunctions.FormatGUID(BaseClasses.clsGlobalFunctions.NZ(s, ""), Application.Database.OLEDBConnection))
         Next
 
         Clipboard.SetText(tmp.ToString)
@@ -260,7 +260,7 @@ Public Class frmSearchSpatialParentResult
     Private Sub SetGridOptions()
         With Me.GridGroupingControl
             ' Overrides the designer's text filter bar and hides the filter bar altogether.
-            .FilterBarModus = GridGroupingEx.eFilterBarModus.NumericFilter
+            .FilterBarModus = GridGroupingEx.eFilterBarModus.Simple
             .IsShowFilterBar = False
             .IsUseAlternatingRowColor = Application.Optionen.AppSettings.IsShowGrid2Farbig
             .IsUseGridLines = Application.Optionen.AppSettings.IsShowGridLines
@@ -355,7 +355,7 @@ Public Class frmSearchSpatialParentResult
         ' The first pass only counts rows with a non-blank action, to set the progress maximum.
         For Each oRow As GridRecord In Me.GridGroupingControl.Table.Records
             'Wenn Aktion=leer, dann dieses Item überspringen, da keine Aktion definiert
-            If clsGlobalFunctions.NZ(oRow.GetData("UseItem"), "").ToString.Trim = "" Then
+            If BaseClasses.clsGlobalFunctions.NZ(oRow.GetData("UseItem"), "").ToString.Trim = "" Then
                 Continue For
             Else
                 iCounter += 1
@@ -380,7 +380,7 @@ Public Class frmSearchSpatialParentResult
             End If
 
             'Wenn Aktion=leer, dann dieses Item überspringen, da keine Aktion definiert
-            If clsGlobalFunctions.NZ(oRow.GetData("UseItem"), "").ToString.Trim = "" Then
+            If BaseClasses.clsGlobalFunctions.NZ(oRow.GetData("UseItem"), "").ToString.Trim = "" Then
                 Continue For
             End If
 

@@ -90,7 +90,7 @@ Partial Class frmSearchUserAccount
         Me.lstBeobachter.ColumnMinWidth = 100
         Me.lstBeobachter.Dock = System.Windows.Forms.DockStyle.Fill
         Me.lstBeobachter.ExcludeColumns = CType(resources.GetObject("lstBeobachter.ExcludeColumns"), System.Collections.Generic.List(Of String))
-        Me.lstBeobachter.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.Button
+        Me.lstBeobachter.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.Simple
         Me.lstBeobachter.InternContextmenuOnHeaders_Enabled = False
         Me.lstBeobachter.InternContextmenuOnHeaders_ShowColumnSchema = False
         Me.lstBeobachter.InternContextmenuOnHeaders_ShowColumnSelector = False
@@ -110,7 +110,7 @@ Partial Class frmSearchUserAccount
         Me.lstBeobachter.IsUseGridLines = False
         Me.lstBeobachter.IsUseInternColumnRemove = False
         Me.lstBeobachter.IsUseInternColumnSelection = False
-        Me.lstBeobachter.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.Titillium_Web_Regular_11_25
+        Me.lstBeobachter.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.MicrosoftSansSerif
         Me.lstBeobachter.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.Small
         Me.lstBeobachter.Location = New System.Drawing.Point(0, 0)
         Me.lstBeobachter.MaxRowsFilterBar = CType(50000, Long)
@@ -119,7 +119,7 @@ Partial Class frmSearchUserAccount
         Me.lstBeobachter.RegistryName = ""
         Me.lstBeobachter.RegistryType = ""
         Me.lstBeobachter.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(221, Byte), Integer), CType(CType(252, Byte), Integer))
-        Me.lstBeobachter.ShowCurrentCellBorderBehavior = Syncfusion.Windows.Forms.Grid.GridShowCurrentCellBorder.SolidAndStay
+        Me.lstBeobachter.ShowCurrentCellBorderBehavior = Syncfusion.Windows.Forms.Grid.GridShowCurrentCellBorder.WhenGridActive
         Me.lstBeobachter.Size = New System.Drawing.Size(803, 410)
         Me.lstBeobachter.StandardColumns = CType(resources.GetObject("lstBeobachter.StandardColumns"), System.Collections.Generic.List(Of String))
         Me.lstBeobachter.TabIndex = 1
@@ -168,11 +168,11 @@ Partial Class frmSearchUserAccount
         Me.txtSuchwert.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtSuchwert.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtSuchwert.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtSuchwert.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Popup
+        Me.txtSuchwert.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtSuchwert.ButtonTabStop = False
         Me.txtSuchwert.ButtonToolTip = ""
         Me.txtSuchwert.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtSuchwert.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.DirectDB
+        Me.txtSuchwert.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtSuchwert.ContextMenuInt = Nothing
         Me.txtSuchwert.DisplayMember = ""
         Me.txtSuchwert.DisplayText = ""
@@ -211,7 +211,7 @@ Partial Class frmSearchUserAccount
         Me.txtSuchwert.TextBackColor = System.Drawing.Color.White
         Me.txtSuchwert.TextColor = System.Drawing.Color.Black
         Me.txtSuchwert.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtSuchwert.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtSuchwert.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtSuchwert.Value = ""
         Me.txtSuchwert.ValueMember = ""
         '

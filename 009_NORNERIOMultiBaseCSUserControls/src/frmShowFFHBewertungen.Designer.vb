@@ -142,11 +142,11 @@ Partial Class frmShowFFHBewertungen
         Me.cboSelection.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboSelection.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboSelection.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboSelection.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Ellipse
+        Me.cboSelection.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboSelection.ButtonTabStop = False
         Me.cboSelection.ButtonToolTip = ""
         Me.cboSelection.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboSelection.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ClickableOnFocus
+        Me.cboSelection.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboSelection.ContextMenuInt = Nothing
         Me.cboSelection.DisplayMember = ""
         Me.cboSelection.DisplayText = ""
@@ -188,7 +188,7 @@ Partial Class frmShowFFHBewertungen
         Me.cboSelection.TextColor = System.Drawing.Color.Black
         Me.cboSelection.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboSelection.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboSelection.Type = NORNERIO.Standard.Controls.Eingabe.eType.SelectDropDown
+        Me.cboSelection.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.cboSelection.Value = ""
         Me.cboSelection.ValueMember = ""
         '

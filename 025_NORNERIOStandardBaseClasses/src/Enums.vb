@@ -93,6 +93,9 @@ Partial Public Class Enums
         ''' AW-Zone.
         ''' </summary>
         AWZone
+        None = 20019
+        BLI_Nordseewasser = 20020
+        Uninitialized = 0
     End Enum
 
     ''' <summary>
@@ -262,6 +265,7 @@ Partial Public Class Enums
         ''' distinct cases.
         ''' </summary>
         eDBF = 9
+        SQLAnywhere = 10 : MSDataService = 11 : Firebird2_1_ODBC = 12 : ADO_Netz = 13 : CompactMDB = 14 : OleDB = 15 : ODBC = 16
     End Enum
 
     ''' <summary>

@@ -489,7 +489,7 @@ Public Class frmMain
       End If
 
       '-- Errormeldung anzeigen
-      Call clsGlobalFunctions.ShowTaskDialog(Me, _
+      Call NORNERIO.Standard.Components.clsGlobalFunctions.ShowTaskDialog(Me, _
                                              "MultiBaseCS", _
                                              exc.Message, _
                                              Microsoft.Samples.TaskDialogIcon.Warning, _
@@ -572,7 +572,7 @@ Public Class frmMain
   Private Sub ShowHelp()
     Dim oApp As New NORNERIO.MultiBaseCS.BaseClasses.clsApplication
 
-    oApp.System.ShowHelp(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eHelpContext.Lizenzmanager, "")
+    oApp.System.ShowHelp(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eHelpContext.Installation_Einrichten_Lizenzverwaltung, "")
   End Sub
   ''' <summary>
   ''' Resets _CreateTables to False and sets it True only when the structure check fails. With no
@@ -689,7 +689,7 @@ Public Class frmMain
   ''' and creates only after Yes.
   ''' </summary>
   Private Sub CreateTables()
-    Dim oRetValue As clsGlobalFunctions.AKTaskDialogCommonButtons
+    Dim oRetValue As NORNERIO.Standard.Components.clsGlobalFunctions.AKTaskDialogCommonButtons
     Dim sErrorMessage As String = "Die Datenbankstruktur konnte nicht erstellt werden."
 
     '-- Abfrage der Benutzerrückmeldung -ob- ein Updatevorgang gestartet werden soll
@@ -699,7 +699,7 @@ Public Class frmMain
       _CreateTables = False
       Exit Sub
     End If
-    oRetValue = clsGlobalFunctions.ShowTaskDialog(Me, _
+    oRetValue = NORNERIO.Standard.Components.clsGlobalFunctions.ShowTaskDialog(Me, _
                                                   cAppTitle, _
                                                   "Datenbankstruktur erstellen?", _
                                                   Microsoft.Samples.TaskDialogIcon.Information, _
@@ -709,7 +709,7 @@ Public Class frmMain
                                                   200, _
                                                   "", _
                                                   Microsoft.Samples.TaskDialogIcon.Information)
-    If oRetValue = clsGlobalFunctions.AKTaskDialogCommonButtons.Yes Then
+    If oRetValue = NORNERIO.Standard.Components.clsGlobalFunctions.AKTaskDialogCommonButtons.Yes Then
       Call CheckDataBaseStatus()
     Else
       Exit Sub
@@ -717,7 +717,7 @@ Public Class frmMain
 
     '-- Tabellen erstellen
     If Not _LizDataBase.CreateBataBaseStructure Then
-      clsGlobalFunctions.ShowTaskDialog(Me, _
+      NORNERIO.Standard.Components.clsGlobalFunctions.ShowTaskDialog(Me, _
                                         cAppTitle, _
                                         "Fehler beim Erstellen der Datenbankstruktur.", _
                                         Microsoft.Samples.TaskDialogIcon.Warning, _
@@ -770,7 +770,7 @@ Public Class frmMain
       End If
 
       If IO.File.Exists(sFilePath) Then
-        Call clsGlobalFunctions.ShowTaskDialog(Me, _
+        Call NORNERIO.Standard.Components.clsGlobalFunctions.ShowTaskDialog(Me, _
                                                cAppTitle, _
                                                "Fehler beim Ersetzen", _
                                                Microsoft.Samples.TaskDialogIcon.Warning, _
@@ -819,7 +819,7 @@ Public Class frmMain
 
 
       If IO.File.Exists(sFilePath) Then
-        Call clsGlobalFunctions.ShowTaskDialog(Me, _
+        Call NORNERIO.Standard.Components.clsGlobalFunctions.ShowTaskDialog(Me, _
                                                cAppTitle, _
                                                "Export erfolgreich", _
                                                Microsoft.Samples.TaskDialogIcon.Information, _
@@ -830,7 +830,7 @@ Public Class frmMain
                                                "", _
                                                Microsoft.Samples.TaskDialogIcon.Information)
       Else
-        Call clsGlobalFunctions.ShowTaskDialog(Me, _
+        Call NORNERIO.Standard.Components.clsGlobalFunctions.ShowTaskDialog(Me, _
                                                cAppTitle, _
                                                "Fehler beim Export", _
                                                Microsoft.Samples.TaskDialogIcon.Warning, _
@@ -891,8 +891,8 @@ Public Class frmMain
 
     If sLicenseNumber.ToString = "" Then Exit Sub
 
-    If Not clsGlobalFunctions.IsGUID(sLicenseNumber.Trim) Then
-      clsGlobalFunctions.ShowTaskDialog(Me, _
+    If Not NORNERIO.Standard.Components.clsGlobalFunctions.IsGUID(sLicenseNumber.Trim) Then
+      NORNERIO.Standard.Components.clsGlobalFunctions.ShowTaskDialog(Me, _
                                         cAppTitle, _
                                         "Falsches Format", _
                                         Microsoft.Samples.TaskDialogIcon.Warning, _
@@ -904,7 +904,7 @@ Public Class frmMain
                                         Microsoft.Samples.TaskDialogIcon.Information)
     Else
       If _LizDataBase.ImportLicenseDataToServer(sLicenseNumber) Then
-        clsGlobalFunctions.ShowTaskDialog(Me, _
+        NORNERIO.Standard.Components.clsGlobalFunctions.ShowTaskDialog(Me, _
                                           cAppTitle, _
                                           "Import erfolgreich", _
                                           Microsoft.Samples.TaskDialogIcon.Information, _
@@ -915,7 +915,7 @@ Public Class frmMain
                                           "", _
                                           Microsoft.Samples.TaskDialogIcon.Information)
       Else
-        clsGlobalFunctions.ShowTaskDialog(Me, _
+        NORNERIO.Standard.Components.clsGlobalFunctions.ShowTaskDialog(Me, _
                                           cAppTitle, _
                                           "Fehler beim Import", _
                                           Microsoft.Samples.TaskDialogIcon.Warning, _
@@ -960,7 +960,7 @@ Public Class frmMain
       End With
 
       If _LizDataBase.Import_LicenseFile(sFilePath) Then
-        Call clsGlobalFunctions.ShowTaskDialog(Me, _
+        Call NORNERIO.Standard.Components.clsGlobalFunctions.ShowTaskDialog(Me, _
                                                cAppTitle, _
                                                "Import erfolgreich", _
                                                Microsoft.Samples.TaskDialogIcon.Information, _
@@ -971,7 +971,7 @@ Public Class frmMain
                                                "", _
                                                Microsoft.Samples.TaskDialogIcon.Information)
       Else
-        Call clsGlobalFunctions.ShowTaskDialog(Me, _
+        Call NORNERIO.Standard.Components.clsGlobalFunctions.ShowTaskDialog(Me, _
                                                cAppTitle, _
                                                "Fehler beim Import", _
                                                Microsoft.Samples.TaskDialogIcon.Warning, _
@@ -999,7 +999,7 @@ Public Class frmMain
     System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
 
     '-- Prüfen, ob vollständiger Datenabgleich notwendig ist
-    If clsGlobalFunctions.IsGUID(_LizDataBase.GUID_License) Then
+    If NORNERIO.Standard.Components.clsGlobalFunctions.IsGUID(_LizDataBase.GUID_License) Then
       ' The return value is not used; a failure here shows only through the update result below.
       _LizDataBase.ImportLicenseDataToServer(_LizDataBase.GUID_License)
     End If
@@ -1008,7 +1008,7 @@ Public Class frmMain
     If _LizDataBase.UpdateLicenseDataFromServer Then
       '-- Datenbankstatus ausgeben
       CheckDataBaseStatus()
-      clsGlobalFunctions.ShowTaskDialog(Me, _
+      NORNERIO.Standard.Components.clsGlobalFunctions.ShowTaskDialog(Me, _
                                         cAppTitle, _
                                         "Aktualisierung erfolgreich", _
                                         Microsoft.Samples.TaskDialogIcon.Information, _
@@ -1021,7 +1021,7 @@ Public Class frmMain
     Else
       '-- Datenbankstatus ausgeben
       CheckDataBaseStatus()
-      clsGlobalFunctions.ShowTaskDialog(Me, _
+      NORNERIO.Standard.Components.clsGlobalFunctions.ShowTaskDialog(Me, _
                                         cAppTitle, _
                                         "Aktualisierung nicht erfolgreich", _
                                         Microsoft.Samples.TaskDialogIcon.Warning, _

@@ -71,7 +71,7 @@ End Namespace
 
 Namespace DevExpress.XtraEditors.Controls
 
-    Public Class CheckedListBoxItem
+    Partial Public Class CheckedListBoxItem
         Private _CheckState As System.Windows.Forms.CheckState
         Friend Owner As System.Windows.Forms.Control
 
@@ -104,7 +104,7 @@ End Namespace
 Namespace DevExpress.XtraEditors
 
     ''' <summary>List box whose CheckedListBoxItem entries carry their own check box; a click on the box toggles it.</summary>
-    Public Class CheckedListBoxControl
+    Partial Public Class CheckedListBoxControl
         Inherits System.Windows.Forms.ListBox
 
         Public Sub New()
@@ -130,7 +130,7 @@ Namespace DevExpress.XtraEditors
 
         Protected Overrides Sub OnMouseClick(e As System.Windows.Forms.MouseEventArgs)
             Dim nIndex As Integer = IndexFromPoint(e.Location)
-            If nIndex >= 0 AndAlso e.X < ItemHeight Then
+            If nIndex >= 0 AndAlso (e.X < ItemHeight OrElse CheckOnClick) Then
                 Dim oItem As Controls.CheckedListBoxItem = TryCast(Items(nIndex), Controls.CheckedListBoxItem)
                 If oItem IsNot Nothing Then oItem.CheckState = If(oItem.CheckState = System.Windows.Forms.CheckState.Checked, System.Windows.Forms.CheckState.Unchecked, System.Windows.Forms.CheckState.Checked)
                 Invalidate()

@@ -25,6 +25,10 @@ Namespace ComponentFactory.Krypton.Toolkit
         GridHeaderLights = 31
         InputControlFormList = 32
         FormClient = 33
+        GridBackgroundCustom3 = 3
+        ContextMenuForm = 4
+        CustomPrimary = 34 : FormLowProfile = 35 : GridBackgroundLowProfile = 36 : HeaderForm = 37
+        ControlCustom1 = 5
     End Enum
 
     Public Enum PaletteState

@@ -10,8 +10,8 @@ Namespace LicenseServiceStandIn
 
     ''' <summary>
     ''' Answers the SOAP operations of AppActivate_V4.asmx on http://localhost:PORT/. Activation
-    ''' (AppActivate, AppActivateEx) answers False; licence data (GetLicenseData, ImportLicenseData)
-    ''' answers an empty string. No key and no licence is ever handed out.
+    ''' (AppActivate, AppActivateEx) answers False; licence data (GetLicenseData) answers an empty string, a key import (ImportLicenseData)
+    ''' a refusal message. No key and no licence is ever handed out.
     ''' </summary>
     Public Class LicenseServer
         Implements IDisposable
@@ -104,8 +104,11 @@ Namespace LicenseServiceStandIn
             Select Case op.LocalName
                 Case "AppActivate", "AppActivateEx"
                     result = "false"
-                Case "GetLicenseData", "ImportLicenseData"
+                Case "GetLicenseData"
                     result = ""
+                Case "ImportLicenseData"
+                    ' clsDataBaseLicense reads an empty answer as accepted: the refusal is a message
+                    result = "Der Lizenzschlüssel wurde nicht angenommen."
                 Case Else
                     ctx.Response.StatusCode = 404
                     ctx.Response.Close()

@@ -613,7 +613,7 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
         End Sub
     End Class
 
-    Public Class SortColumnDescriptorCollection
+    Partial Public Class SortColumnDescriptorCollection
         Inherits System.Collections.ObjectModel.Collection(Of String)
         Public Event Changed As EventHandler
         Friend Sub RaiseChanged()
@@ -715,7 +715,7 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
     End Class
 
     ''' <summary>The table part of the grid: the DataGridView that shows the records.</summary>
-    Public Class GridTableControl
+    Partial Public Class GridTableControl
         Inherits GridControlBase
         Private ReadOnly _Grid As GridGroupingControl
         Friend Sub New(grid As GridGroupingControl)

@@ -94,7 +94,7 @@ Partial Public Class frmAssiAnalysis
             If optDataBase.Checked = True Then
                 Return BaseClasses.clsEnums.eDataSourceMode.DataBase
             Else
-                Return BaseClasses.clsEnums.eDataSourceMode.Archiv
+                Return BaseClasses.clsEnums.eDataSourceMode.DataBase
             End If
         End Get
     End Property
@@ -452,7 +452,7 @@ Partial Public Class frmAssiAnalysis
         txtShapeField.IsReadOnly = True
         ' The field name is read-only here; its value comes from the stored ShapeField setting,
         ' with an empty default.
-        txtShapeField.Type = Standard.Controls.DevEx.Eingabe.eType.Text
+        txtShapeField.Type = Standard.Controls.DevEx.Eingabe.eType.Textbox
         txtShapeField.Value = "- keine Auswahl -"
 
         ' The defaults depend on the current year and only apply when nothing has been stored yet.

@@ -217,7 +217,7 @@ Partial Public Class frmAssiAnalysis
         Return False
       End If
 
-      _ShapeFile = clsFunctions.OpenShapeFile(ShapeFile.Trim)
+      _ShapeFile = NORNERIO.Standard.GIS.clsFunctions.OpenShapeFile(ShapeFile.Trim)
 
       If _ShapeFile Is Nothing Then
         If ShowMsg Then
@@ -260,7 +260,7 @@ Partial Public Class frmAssiAnalysis
         ' Values below 180 are read as degrees, and so are negative values.
         Dim mx As Double = (_ShapeFile.Ausdehnung.MaxX + _ShapeFile.Ausdehnung.MinX) / 2
         If mx < 180 Then
-          cboEPSGShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.WGS84
+          cboEPSGShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84
         ElseIf mx < 3000000 Then
           cboEPSGShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.DHDN_3_Degree_Gauss_zone_2
         ElseIf mx < 4000000 Then
@@ -280,7 +280,7 @@ Partial Public Class frmAssiAnalysis
       _ShapeFilePath = ShapeFile.Trim
       txtShapeFile.Value = _ShapeFilePath
 
-      txtShapeField.Type = Eingabe.eType.Auswahlfelder
+      txtShapeField.Type = Eingabe.eType.DropDown
       txtShapeField.IsReadOnly = False
       txtShapeField.Clear()
       ' The placeholder is the first entry and the default, so the user must pick a real field
@@ -489,7 +489,7 @@ Partial Public Class frmAssiAnalysis
     ' Without _App there is no help system, so the request is ignored.
     If _App Is Nothing Then Exit Sub
 
-    _App.System.ShowHelp(BaseClasses.clsEnums.eHelpContext.Assistent_Auswertung, "")
+    _App.System.ShowHelp(BaseClasses.clsEnums.eHelpContext.Auswertung_Allgemein, "")
 
   End Sub
 

@@ -1562,7 +1562,7 @@ Partial Class frmAssiAnalysis
         Me.txtShapeField.SelectOnFocus = True
         Me.txtShapeField.Size = New System.Drawing.Size(433, 21)
         Me.txtShapeField.TabIndex = 2
-        Me.txtShapeField.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Punkt
+        Me.txtShapeField.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'rootShapeFile
         '

@@ -29,9 +29,9 @@ Public Class frmAssiAnalysisBatBase
             ' optFilter starts checked, and anything other than the whole database counts as the
             ' filter.
             If optDataBase.Checked Then
-                Return eDataSourceMode.eWholeDatabase
+                Return eDataSourceMode.DataBase
             Else
-                Return eDataSourceMode.eFilter
+                Return eDataSourceMode.ActiveFilter
             End If
         End Get
     End Property
@@ -809,65 +809,65 @@ Public Class frmAssiAnalysisBatBase
         Select Case Me.AnalysisType
 
             Case eAnalysisTypeBatBase.eMatrix
-                _App.System.ShowHelp(eHelpContext.eBatBase, "matrix")
+                _App.System.ShowHelp(eHelpContext.BatBase_Allgemein, "matrix")
 
             Case eAnalysisTypeBatBase.eAlterGeschlecht
-                _App.System.ShowHelp(eHelpContext.eBatBase, "altergeschlecht")
+                _App.System.ShowHelp(eHelpContext.BatBase_Allgemein, "altergeschlecht")
 
             Case eAnalysisTypeBatBase.eBeringungJahr
-                _App.System.ShowHelp(eHelpContext.eBatBase, "beringungjahr")
+                _App.System.ShowHelp(eHelpContext.BatBase_Allgemein, "beringungjahr")
 
             Case eAnalysisTypeBatBase.eBeringungSommerWinter
-                _App.System.ShowHelp(eHelpContext.eBatBase, "beringungsommerwinter")
+                _App.System.ShowHelp(eHelpContext.BatBase_Allgemein, "beringungsommerwinter")
 
             Case eAnalysisTypeBatBase.eBeringungZeitraum
-                _App.System.ShowHelp(eHelpContext.eBatBase, "beringungzeitraum")
+                _App.System.ShowHelp(eHelpContext.BatBase_Allgemein, "beringungzeitraum")
 
             Case eAnalysisTypeBatBase.eEntfernung
-                _App.System.ShowHelp(eHelpContext.eBatBase, "entfernung")
+                _App.System.ShowHelp(eHelpContext.BatBase_Allgemein, "entfernung")
 
             Case eAnalysisTypeBatBase.eHabitatBundesland
-                _App.System.ShowHelp(eHelpContext.eBatBase, "habidesbundesland")
+                _App.System.ShowHelp(eHelpContext.BatBase_Allgemein, "habidesbundesland")
 
             Case eAnalysisTypeBatBase.eHabitatShape
-                _App.System.ShowHelp(eHelpContext.eBatBase, "habidesshape")
+                _App.System.ShowHelp(eHelpContext.BatBase_Allgemein, "habidesshape")
 
             Case eAnalysisTypeBatBase.eHabitatBundeslandZusammengefasst
-                _App.System.ShowHelp(eHelpContext.eBatBase, "habidesbundeslandzusammengefasst")
+                _App.System.ShowHelp(eHelpContext.BatBase_Allgemein, "habidesbundeslandzusammengefasst")
 
             Case eAnalysisTypeBatBase.eHabitatShapeZusammengefasst
-                _App.System.ShowHelp(eHelpContext.eBatBase, "habidesshapezusammengefasst")
+                _App.System.ShowHelp(eHelpContext.BatBase_Allgemein, "habidesshapezusammengefasst")
 
             Case eAnalysisTypeBatBase.eLaenderauswertung
-                _App.System.ShowHelp(eHelpContext.eBatBase, "laenderauswertung")
+                _App.System.ShowHelp(eHelpContext.BatBase_Allgemein, "laenderauswertung")
 
             Case eAnalysisTypeBatBase.eWiederfundeAlterGeschlecht
-                _App.System.ShowHelp(eHelpContext.eBatBase, "wiederfundealtergeschlecht")
+                _App.System.ShowHelp(eHelpContext.BatBase_Allgemein, "wiederfundealtergeschlecht")
 
             Case eAnalysisTypeBatBase.eWiederfundeAlterGeschlechtIndividuen
-                _App.System.ShowHelp(eHelpContext.eBatBase, "wiederfundealtergeschlechtindividuen")
+                _App.System.ShowHelp(eHelpContext.BatBase_Allgemein, "wiederfundealtergeschlechtindividuen")
 
             Case eAnalysisTypeBatBase.eWiederfundeRateArt
-                _App.System.ShowHelp(eHelpContext.eBatBase, "wiederfundratenart")
+                _App.System.ShowHelp(eHelpContext.BatBase_Allgemein, "wiederfundratenart")
 
             Case eAnalysisTypeBatBase.eWiederfundeRateJahre
-                _App.System.ShowHelp(eHelpContext.eBatBase, "wiederfundratenjahre")
+                _App.System.ShowHelp(eHelpContext.BatBase_Allgemein, "wiederfundratenjahre")
 
             Case eAnalysisTypeBatBase.eWiederfundeSommerWinter
-                _App.System.ShowHelp(eHelpContext.eBatBase, "wiederfundesommerwinter")
+                _App.System.ShowHelp(eHelpContext.BatBase_Allgemein, "wiederfundesommerwinter")
 
             Case eAnalysisTypeBatBase.eWiederfundeSommerWinterIndividuen
-                _App.System.ShowHelp(eHelpContext.eBatBase, "wiederfundesommerwinterindividuen")
+                _App.System.ShowHelp(eHelpContext.BatBase_Allgemein, "wiederfundesommerwinterindividuen")
 
             Case eAnalysisTypeBatBase.eWiederfundeZeitraum
-                _App.System.ShowHelp(eHelpContext.eBatBase, "wiederfundezeitraum")
+                _App.System.ShowHelp(eHelpContext.BatBase_Allgemein, "wiederfundezeitraum")
 
             Case eAnalysisTypeBatBase.eWiederfundeZeitraumIndividuen
-                _App.System.ShowHelp(eHelpContext.eBatBase, "wiederfundezeitraumindividuen")
+                _App.System.ShowHelp(eHelpContext.BatBase_Allgemein, "wiederfundezeitraumindividuen")
 
             ' Types without a topic open the BatBase help with an empty topic.
             Case Else
-                _App.System.ShowHelp(eHelpContext.eBatBase, "")
+                _App.System.ShowHelp(eHelpContext.BatBase_Allgemein, "")
 
         End Select
 

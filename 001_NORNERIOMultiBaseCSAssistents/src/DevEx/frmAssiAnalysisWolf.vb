@@ -110,9 +110,9 @@ Public Class frmAssiAnalysisWolf
         Get
             ' Any state in which the database option is not checked counts as filter mode.
             If optDataBase.Checked Then
-                Return clsEnums.eDataSourceMode.AllData
+                Return clsEnums.eDataSourceMode.DataBase
             Else
-                Return clsEnums.eDataSourceMode.FilterData
+                Return clsEnums.eDataSourceMode.ActiveFilter
             End If
         End Get
     End Property

@@ -115,7 +115,7 @@ Partial Public Class frmAssiBeobachtungenEdit
             ' Any mode other than SelectedEntries or DataBase uses the filter list. A list the
             ' caller never set is returned as Nothing.
             Select Case DataSourceModus
-                Case clsEnums.eDataSourceMode.SelectedEntries
+                Case clsEnums.eDataSourceMode.SelectedEntrys
                     Return GUID_Daten_SelectedEntrys
                 Case clsEnums.eDataSourceMode.DataBase
                     Return GUID_Daten_DataBase
@@ -131,9 +131,9 @@ Partial Public Class frmAssiBeobachtungenEdit
             If optDataBase.Checked = True Then
                 Return eDataSourceMode.DataBase
             ElseIf optSelected.Checked Then
-                Return eDataSourceMode.SelectedEntries
+                Return eDataSourceMode.SelectedEntrys
             Else
-                Return eDataSourceMode.Filtered
+                Return eDataSourceMode.ActiveFilter
             End If
         End Get
         Set(value As eDataSourceMode)
@@ -141,7 +141,7 @@ Partial Public Class frmAssiBeobachtungenEdit
             Select Case value
                 Case eDataSourceMode.DataBase
                     optDataBase.Checked = True
-                Case eDataSourceMode.SelectedEntries
+                Case eDataSourceMode.SelectedEntrys
                     optSelected.Checked = True
                 Case Else
                     optFilter.Checked = True

@@ -116,25 +116,25 @@ Namespace DevEx
                     ' The checked-on box accepts digits and dots only; no slash, dash or space can
                     ' be typed.
                     Me.txtGeprueft_GeprueftAm.Value = ""
-                    Me.txtGeprueft_GeprueftAm.Type = Eingabe.eType.Numeric
+                    Me.txtGeprueft_GeprueftAm.Type = Eingabe.eType.Textbox
                     Me.txtGeprueft_GeprueftAm.AllowedChars = "0123456789."
 
                     ' The info box is free text. Empty AllowedChars goes with every Text-type
                     ' input in this method.
                     Me.txtGeprueft_GeprueftInfo.Value = ""
-                    Me.txtGeprueft_GeprueftInfo.Type = Eingabe.eType.Text
+                    Me.txtGeprueft_GeprueftInfo.Type = Eingabe.eType.Textbox
                     Me.txtGeprueft_GeprueftInfo.AllowedChars = ""
 
                 ' Both table free-text fields use the general input box, not
                 ' txtEingabeBemerkung_Wert, and set no MaxLength.
                 Case clsEnums.eEditDataField.Bemerkung_Freitext_Tabelle
                     Me.txtEingabe_Wert.Value = ""
-                    Me.txtEingabe_Wert.Type = Eingabe.eType.Text
+                    Me.txtEingabe_Wert.Type = Eingabe.eType.Textbox
                     Me.txtEingabe_Wert.AllowedChars = ""
 
                 Case clsEnums.eEditDataField.AnmerkungBem_Freitext_Tabelle
                     Me.txtEingabe_Wert.Value = ""
-                    Me.txtEingabe_Wert.Type = Eingabe.eType.Text
+                    Me.txtEingabe_Wert.Type = Eingabe.eType.Textbox
                     Me.txtEingabe_Wert.AllowedChars = ""
 
                 ' Three fields share the species list. The display column is forced to
@@ -437,7 +437,7 @@ Namespace DevEx
                   clsEnums.eEditDataField.IndiViduen_Biber_Sonstig_Anzahl, _
                   clsEnums.eEditDataField.IndiViduen_Biber_Sonstig_AnzahlUnbestimmt
                     Me.txtEingabe_Wert.Value = ""
-                    Me.txtEingabe_Wert.Type = Eingabe.eType.Numeric
+                    Me.txtEingabe_Wert.Type = Eingabe.eType.Textbox
                     ' Digits only: no sign and no decimal separator can be typed, so only whole,
                     ' non-negative counts are possible.
                     Me.txtEingabe_Wert.AllowedChars = "0123456789"
@@ -453,33 +453,33 @@ Namespace DevEx
                   clsEnums.eEditDataField.IndiViduen_Fraß_Laenge_B_mm, _
                   clsEnums.eEditDataField.IndiViduen_Fraß_Breite_mm
                     Me.txtEingabe_Wert.Value = ""
-                    Me.txtEingabe_Wert.Type = Eingabe.eType.Numeric
+                    Me.txtEingabe_Wert.Type = Eingabe.eType.Textbox
                     ' The comma is the only separator allowed, with no dot and no minus sign. A
                     ' value typed with a dot, as GPS_Hoehe uses, cannot be entered here.
                     Me.txtEingabe_Wert.AllowedChars = "0123456789,"
 
                 Case clsEnums.eEditDataField.GPS_DatumZeit
                     Me.txtEingabe_Wert.Value = ""
-                    Me.txtEingabe_Wert.Type = Eingabe.eType.Numeric
+                    Me.txtEingabe_Wert.Type = Eingabe.eType.Textbox
                     ' Beyond digits, this set allows comma, dot, colon, space, X and Y. The
                     ' individual-level GPS field below allows only digits and dots.
                     Me.txtEingabe_Wert.AllowedChars = "0123456789,.: XY"
 
                 Case clsEnums.eEditDataField.GPS_Hoehe
                     Me.txtEingabe_Wert.Value = ""
-                    Me.txtEingabe_Wert.Type = Eingabe.eType.Numeric
+                    Me.txtEingabe_Wert.Type = Eingabe.eType.Textbox
                     ' Height takes a dot, not the comma used by the measurement fields.
                     Me.txtEingabe_Wert.AllowedChars = "0123456789."
 
                 Case clsEnums.eEditDataField.IndiViduen_GPS_DatumZeit
                     Me.txtEingabe_Wert.Value = ""
-                    Me.txtEingabe_Wert.Type = Eingabe.eType.Numeric
+                    Me.txtEingabe_Wert.Type = Eingabe.eType.Textbox
                     ' Narrower than GPS_DatumZeit above: digits and dots only.
                     Me.txtEingabe_Wert.AllowedChars = "0123456789."
 
                 Case clsEnums.eEditDataField.PruefLinkURLTabelleId
                     Me.txtEingabe_Wert.Value = ""
-                    Me.txtEingabe_Wert.Type = Eingabe.eType.Numeric
+                    Me.txtEingabe_Wert.Type = Eingabe.eType.Textbox
                     ' Digits and slash only; no letters or other URL characters can be typed.
                     Me.txtEingabe_Wert.AllowedChars = "0123456789/"
 
@@ -1161,7 +1161,7 @@ Namespace DevEx
                 Case clsEnums.eEditDataField.BiotopNames, _
                   clsEnums.eEditDataField.Anmerkung_Freitext
                     Me.txtEingabe_Wert.Value = ""
-                    Me.txtEingabe_Wert.Type = Eingabe.eType.Text
+                    Me.txtEingabe_Wert.Type = Eingabe.eType.Textbox
                     Me.txtEingabe_Wert.AllowedChars = ""
                     ' MaxLength is set only in this branch. Other branches that use
                     ' txtEingabe_Wert leave it unchanged, so if FillValues runs again on the same
@@ -1172,7 +1172,7 @@ Namespace DevEx
                 ' remark field, which uses txtEingabe_Wert.
                 Case clsEnums.eEditDataField.Bemerkung_Freitext
                     Me.txtEingabeBemerkung_Wert.Value = ""
-                    Me.txtEingabeBemerkung_Wert.Type = Eingabe.eType.Text
+                    Me.txtEingabeBemerkung_Wert.Type = Eingabe.eType.Textbox
                     Me.txtEingabeBemerkung_Wert.AllowedChars = ""
 
 

@@ -138,7 +138,7 @@ Namespace DevEx
       End Select
 
       Select Case DataSourceModus
-        Case clsEnums.eDataSourceMode.Filter
+        Case clsEnums.eDataSourceMode.ActiveFilter
           'Infotext für die Zusammenstellung einblenden
           lstResults.Items.Add("Die zu verarbeitenden Beobachtungen werden zusammengestellt.")
           lstResults.Refresh()

@@ -312,7 +312,7 @@ Partial Class frmAssiBeobachtungenEdit
         Me.cboField.Name = "cboField"
         Me.cboField.Size = New System.Drawing.Size(503, 21)
         Me.cboField.TabIndex = 0
-        Me.cboField.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Kombobox
+        Me.cboField.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         Me.cboField.Value = ""
         '
         'txtEingabe_Wert
@@ -325,7 +325,7 @@ Partial Class frmAssiBeobachtungenEdit
         Me.txtEingabe_Wert.Name = "txtEingabe_Wert"
         Me.txtEingabe_Wert.Size = New System.Drawing.Size(503, 21)
         Me.txtEingabe_Wert.TabIndex = 1
-        Me.txtEingabe_Wert.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+        Me.txtEingabe_Wert.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         Me.txtEingabe_Wert.Value = ""
         '
         'cmdEingabe_SpecialFunction
@@ -373,7 +373,7 @@ Partial Class frmAssiBeobachtungenEdit
         Me.txtGeprueft_GeprueftAm.Name = "txtGeprueft_GeprueftAm"
         Me.txtGeprueft_GeprueftAm.Size = New System.Drawing.Size(503, 21)
         Me.txtGeprueft_GeprueftAm.TabIndex = 5
-        Me.txtGeprueft_GeprueftAm.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+        Me.txtGeprueft_GeprueftAm.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         Me.txtGeprueft_GeprueftAm.Value = ""
         '
         'txtGeprueft_GeprueftDurch
@@ -400,7 +400,7 @@ Partial Class frmAssiBeobachtungenEdit
         Me.txtGeprueft_GeprueftInfo.Name = "txtGeprueft_GeprueftInfo"
         Me.txtGeprueft_GeprueftInfo.Size = New System.Drawing.Size(503, 21)
         Me.txtGeprueft_GeprueftInfo.TabIndex = 7
-        Me.txtGeprueft_GeprueftInfo.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+        Me.txtGeprueft_GeprueftInfo.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         Me.txtGeprueft_GeprueftInfo.Value = ""
         '
         'txtEingabeBemerkung_Wert
@@ -414,7 +414,7 @@ Partial Class frmAssiBeobachtungenEdit
         Me.txtEingabeBemerkung_Wert.Name = "txtEingabeBemerkung_Wert"
         Me.txtEingabeBemerkung_Wert.Size = New System.Drawing.Size(503, 118)
         Me.txtEingabeBemerkung_Wert.TabIndex = 8
-        Me.txtEingabeBemerkung_Wert.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+        Me.txtEingabeBemerkung_Wert.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         Me.txtEingabeBemerkung_Wert.Value = ""
         '
         'txtEingabe_Fundpunkt
@@ -427,7 +427,7 @@ Partial Class frmAssiBeobachtungenEdit
         Me.txtEingabe_Fundpunkt.Name = "txtEingabe_Fundpunkt"
         Me.txtEingabe_Fundpunkt.Size = New System.Drawing.Size(503, 21)
         Me.txtEingabe_Fundpunkt.TabIndex = 9
-        Me.txtEingabe_Fundpunkt.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+        Me.txtEingabe_Fundpunkt.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         Me.txtEingabe_Fundpunkt.Value = ""
         '
         'cmdEingabeFundpunkt_Fundpunktverortung
@@ -473,7 +473,7 @@ Partial Class frmAssiBeobachtungenEdit
         Me.txtStatusError_Text.Name = "txtStatusError_Text"
         Me.txtStatusError_Text.Size = New System.Drawing.Size(503, 21)
         Me.txtStatusError_Text.TabIndex = 13
-        Me.txtStatusError_Text.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+        Me.txtStatusError_Text.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         Me.txtStatusError_Text.Value = ""
         '
         'cmdStart

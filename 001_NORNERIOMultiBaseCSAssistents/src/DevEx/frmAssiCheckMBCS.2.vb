@@ -206,11 +206,11 @@ Partial Public Class frmAssiCheckMBCS
             ' Only meaningful in internal mode; external mode always reports undefiniert. In
             ' internal mode anything other than optDataBase counts as file.
             If Not IsCheckInternDataBase Then
-                Return clsEnums.eDataSourceMode.undefiniert
+                Return clsEnums.eDataSourceMode.EmptyDataBase
             ElseIf optDataBase.Checked Then
                 Return clsEnums.eDataSourceMode.database
             Else
-                Return clsEnums.eDataSourceMode.file
+                Return clsEnums.eDataSourceMode.DataBase
             End If
         End Get
     End Property

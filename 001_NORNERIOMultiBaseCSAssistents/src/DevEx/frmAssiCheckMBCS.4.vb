@@ -156,7 +156,7 @@ Partial Public Class frmAssiCheckMBCS
         GridGrouping.SpalteBreiteFest(GridGrouping.SpaltenNamenAlle(0)) = 200
         GridGrouping.SpalteFuellgewicht(GridGrouping.SpaltenNamenAlle(1)) = 100
         GridGrouping.BildlaufWaagerecht = GridEx.eBildlauf.Nie
-        GridGrouping.BildlaufSenkrecht = GridEx.eBildlauf.Automatisch
+        GridGrouping.BildlaufSenkrecht = GridEx.eBildlauf.BeiBedarf
 
     End Sub
 

@@ -802,7 +802,7 @@ Partial Class frmAssiCheckMBCS
         Me.txtPuffer.Name = "txtPuffer"
         Me.txtPuffer.Size = New System.Drawing.Size(438, 21)
         Me.txtPuffer.TabIndex = 3
-        Me.txtPuffer.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Kommazahl
+        Me.txtPuffer.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         Me.txtPuffer.Value = ""
         '
         'chkCheckInalidOrSynonymSpecies
@@ -989,7 +989,7 @@ Partial Class frmAssiCheckMBCS
         Me.txtFilesFolder.Name = "txtFilesFolder"
         Me.txtFilesFolder.Size = New System.Drawing.Size(518, 21)
         Me.txtFilesFolder.TabIndex = 1
-        Me.txtFilesFolder.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Verzeichnis
+        Me.txtFilesFolder.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.FolderSelect
         Me.txtFilesFolder.Value = ""
         '
         'chkCheckCompareDBBeobachtungen

@@ -17,9 +17,9 @@ Namespace DevEx
                 ' nothing is selected, falls back to the selected observations, which the designer
                 ' also preselects.
                 If rgQuelle.SelectedIndex = 1 Then
-                    Return clsEnums.eDataSourceMode.FilteredObjects
+                    Return clsEnums.eDataSourceMode.ActiveFilter
                 Else
-                    Return clsEnums.eDataSourceMode.SelectedObjects
+                    Return clsEnums.eDataSourceMode.SelectedEntrys
                 End If
             End Get
         End Property

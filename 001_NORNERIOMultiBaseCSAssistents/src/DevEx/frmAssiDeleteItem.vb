@@ -297,9 +297,9 @@ Public Class frmAssiDeleteItem
             ' test is skipped.
             Dim ColumnName As String = Tabelle & "." & Pflichtfeld
             Select Case _App.Database.DBMS
-                Case eDBMS.Access
+                Case eDBMS.eAccess
                     Column.Append(" AND " & ColumnName & " IS NOT NULL")
-                Case eDBMS.Postgres
+                Case eDBMS.ePostGreSQL
                     Column.Append(" AND DATALENGTH(" & ColumnName & ")>0")
                 Case Else
                     Column.Append(" AND " & ColumnName & " IS NOT NULL AND " & ColumnName & "<>''")
@@ -640,7 +640,7 @@ Public Class frmAssiDeleteItem
 
         'Grid anzeigen:
         With DataGridView
-            .BreiteAusfuellen = Standard.Controls.DevEx.GridEx.eBreiteAusfuellen.Alle
+            .BreiteAusfuellen = Standard.Controls.DevEx.GridEx.eBreiteAusfuellen.Immer
             .AllowUserEditColumnPositions = False
             .AllowUserResizeColumns = False
             .AllowUserResizeRows = False

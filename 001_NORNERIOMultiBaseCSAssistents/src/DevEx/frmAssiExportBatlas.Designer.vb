@@ -221,7 +221,7 @@ Partial Class frmAssiExportBatlas
         Me.cboStoreLoginData.Name = "cboStoreLoginData"
         Me.cboStoreLoginData.SelectOnFocus = True
         Me.cboStoreLoginData.AllowedChars = ""
-        Me.cboStoreLoginData.Type = Standard.Controls.DevEx.Eingabe.eType.Combobox
+        Me.cboStoreLoginData.Type = Standard.Controls.DevEx.Eingabe.eType.DropDown
         Me.cboStoreLoginData.Size = New System.Drawing.Size(438, 20)
         Me.cboStoreLoginData.TabIndex = 2
         '
@@ -309,7 +309,7 @@ Partial Class frmAssiExportBatlas
         Me.cboNoRingingData.Name = "cboNoRingingData"
         Me.cboNoRingingData.SelectOnFocus = True
         Me.cboNoRingingData.AllowedChars = ""
-        Me.cboNoRingingData.Type = Standard.Controls.DevEx.Eingabe.eType.Combobox
+        Me.cboNoRingingData.Type = Standard.Controls.DevEx.Eingabe.eType.DropDown
         Me.cboNoRingingData.Size = New System.Drawing.Size(548, 20)
         Me.cboNoRingingData.TabIndex = 0
         '

@@ -43,9 +43,9 @@ Public Class frmAssiExportBatlas
             ' Index 1 is the "Gesamte Datenbank" item; every other index, including -1 when
             ' nothing is selected, means the current filter.
             If rgDatenquelle.SelectedIndex = 1 Then
-                Return clsEnums.eDataSourceMode.All
+                Return clsEnums.eDataSourceMode.DataBase
             Else
-                Return clsEnums.eDataSourceMode.Filtered
+                Return clsEnums.eDataSourceMode.ActiveFilter
             End If
         End Get
     End Property

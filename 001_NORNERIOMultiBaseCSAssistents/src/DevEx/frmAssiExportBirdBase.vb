@@ -43,7 +43,7 @@ Public Class frmAssiExportBirdBase
 
     Private Sub WizardControl_Help(sender As Object, e As EventArgs) Handles WizardControl.Help
         ' Shows no help when _App or its System is Nothing.
-        _App?.System?.ShowHelp(clsEnums.eHelpContext.eHelpExportBirdBase)
+        _App?.System?.ShowHelp(clsEnums.eHelpContext.BirdBase_Allgemein)
     End Sub
 
     ''' <summary>
@@ -374,11 +374,11 @@ Public Class frmAssiExportBirdBase
             ' changes the mapping. No selection (-1) falls through to the current filter.
             Select Case rgDatenquelle.SelectedIndex
                 Case 1
-                    Return clsEnums.eDataSourceMode.eAllDataSets
+                    Return clsEnums.eDataSourceMode.DataBase
                 Case 2
-                    Return clsEnums.eDataSourceMode.eNoDataSets
+                    Return clsEnums.eDataSourceMode.EmptyDataBase
                 Case Else
-                    Return clsEnums.eDataSourceMode.eFilteredDataSets
+                    Return clsEnums.eDataSourceMode.ActiveFilter
             End Select
         End Get
     End Property

@@ -371,7 +371,7 @@ Partial Class frmAssiExportCSVBatBase
         Me.cboModusCSVAusgabe.Name = "cboModusCSVAusgabe"
         Me.cboModusCSVAusgabe.Size = New System.Drawing.Size(538, 20)
         Me.cboModusCSVAusgabe.TabIndex = 0
-        Me.cboModusCSVAusgabe.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Auswahl
+        Me.cboModusCSVAusgabe.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         '
         'txtJahrVon
         '
@@ -405,7 +405,7 @@ Partial Class frmAssiExportCSVBatBase
         Me.cboUseAllDataFromRingnummer.Name = "cboUseAllDataFromRingnummer"
         Me.cboUseAllDataFromRingnummer.SelectOnFocus = True
         Me.cboUseAllDataFromRingnummer.AllowedChars = ""
-        Me.cboUseAllDataFromRingnummer.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Auswahl
+        Me.cboUseAllDataFromRingnummer.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         Me.cboUseAllDataFromRingnummer.Size = New System.Drawing.Size(622, 20)
         Me.cboUseAllDataFromRingnummer.TabIndex = 3
         '
@@ -560,7 +560,7 @@ Partial Class frmAssiExportCSVBatBase
         Me.cboBeringung.Name = "cboBeringung"
         Me.cboBeringung.Size = New System.Drawing.Size(456, 20)
         Me.cboBeringung.TabIndex = 0
-        Me.cboBeringung.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Auswahl
+        Me.cboBeringung.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         '
         'cboWiederfund
         '
@@ -572,7 +572,7 @@ Partial Class frmAssiExportCSVBatBase
         Me.cboWiederfund.Name = "cboWiederfund"
         Me.cboWiederfund.Size = New System.Drawing.Size(456, 20)
         Me.cboWiederfund.TabIndex = 1
-        Me.cboWiederfund.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Auswahl
+        Me.cboWiederfund.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         '
         'cboBeringungZuWiederfund
         '
@@ -584,7 +584,7 @@ Partial Class frmAssiExportCSVBatBase
         Me.cboBeringungZuWiederfund.Name = "cboBeringungZuWiederfund"
         Me.cboBeringungZuWiederfund.Size = New System.Drawing.Size(456, 20)
         Me.cboBeringungZuWiederfund.TabIndex = 2
-        Me.cboBeringungZuWiederfund.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Auswahl
+        Me.cboBeringungZuWiederfund.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         '
         'cboZeitraumModus
         '
@@ -596,7 +596,7 @@ Partial Class frmAssiExportCSVBatBase
         Me.cboZeitraumModus.Name = "cboZeitraumModus"
         Me.cboZeitraumModus.Size = New System.Drawing.Size(456, 20)
         Me.cboZeitraumModus.TabIndex = 3
-        Me.cboZeitraumModus.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Auswahl
+        Me.cboZeitraumModus.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         '
         'txtWinterStart
         '

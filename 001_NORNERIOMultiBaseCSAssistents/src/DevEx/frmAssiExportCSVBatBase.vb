@@ -87,7 +87,7 @@ Namespace DevEx
                 ' Anything other than an explicit database choice falls back to the current
                 ' filter, which is also the default radio option.
                 If optDataBase.Checked Then Return clsEnums.eDataSourceMode.DataBase
-                Return clsEnums.eDataSourceMode.CurrentFilter
+                Return clsEnums.eDataSourceMode.ActiveFilter
             End Get
         End Property
 
@@ -408,7 +408,7 @@ Namespace DevEx
             Cancel = False
             ' The dialog is preset with the current value, so it opens at the last export file.
             FileName = txtFileName.Value
-            DialogType = Eingabe.eDialogType.Datei_Speichern
+            DialogType = Eingabe.eDialogType.SaveFileDialog
             Title = "CSV-Datei exportieren"
             OverwritePromt = True
             FileFilter = "CSV-Datei (*.csv)|*.csv"
@@ -452,7 +452,7 @@ Namespace DevEx
         End Sub
 
         Private Sub WizardControl_Help(ByVal sender As Object, ByVal e As EventArgs) Handles WizardControl.Help
-            _App.System.ShowHelp(clsEnums.eHelpContext.Assi_Export_CSVBatBase, "")
+            _App.System.ShowHelp(clsEnums.eHelpContext.Export_CSV_Datei_BatBase, "")
         End Sub
 
         Private Sub WizardControl_Cancel(ByVal sender As Object, ByVal e As EventArgs) Handles WizardControl.Cancel

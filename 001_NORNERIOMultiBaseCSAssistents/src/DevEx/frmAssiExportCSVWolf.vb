@@ -28,9 +28,9 @@ Public Class frmAssiExportCSVWolf
             ' Index 1 is "Gesamte Datenbank". Any other index, including -1 for no selection,
             ' means the current filter.
             If rgDatenquelle.SelectedIndex = 1 Then
-                Return BaseClasses.clsEnums.eDataSourceMode.ALL
+                Return BaseClasses.clsEnums.eDataSourceMode.DataBase
             Else
-                Return BaseClasses.clsEnums.eDataSourceMode.vSelected
+                Return BaseClasses.clsEnums.eDataSourceMode.ActiveFilter
             End If
         End Get
     End Property

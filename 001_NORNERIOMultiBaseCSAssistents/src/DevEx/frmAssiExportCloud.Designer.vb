@@ -216,7 +216,7 @@ Partial Class frmAssiExportCloud
         Me.cboStoreLoginData.Name = "cboStoreLoginData"
         Me.cboStoreLoginData.SelectOnFocus = True
         Me.cboStoreLoginData.AllowedChars = ""
-        Me.cboStoreLoginData.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Liste
+        Me.cboStoreLoginData.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
         Me.cboStoreLoginData.Size = New System.Drawing.Size(428, 20)
         Me.cboStoreLoginData.TabIndex = 2
         '

@@ -67,9 +67,9 @@ Public Class frmAssiExportCloud
             ' Only index 1 means the whole database. Any other index, including no selection,
             ' falls back to the filter.
             If rgDatenquelle.SelectedIndex = 1 Then
-                Return clsEnums.eDataSourceMode.GesamteDatenbank
+                Return clsEnums.eDataSourceMode.DataBase
             End If
-            Return clsEnums.eDataSourceMode.Filter
+            Return clsEnums.eDataSourceMode.ActiveFilter
         End Get
     End Property
 

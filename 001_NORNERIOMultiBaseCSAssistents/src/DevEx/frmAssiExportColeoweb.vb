@@ -36,7 +36,7 @@ Namespace DevEx
             Get
                 ' Index 1 is "Gesamte Datenbank" in the designer's item order. Any other index,
                 ' including none selected, means Filter.
-                If rgDatenquelle.SelectedIndex = 1 Then Return BaseClasses.clsEnums.eDataSourceMode.All Else Return BaseClasses.clsEnums.eDataSourceMode.Filter
+                If rgDatenquelle.SelectedIndex = 1 Then Return BaseClasses.clsEnums.eDataSourceMode.DataBase Else Return BaseClasses.clsEnums.eDataSourceMode.ActiveFilter
             End Get
         End Property
 

@@ -679,7 +679,7 @@ Partial Class frmAssiExportDarwinCore
         Me.txtMeta_License.SelectOnFocus = True
         Me.txtMeta_License.Size = New System.Drawing.Size(452, 21)
         Me.txtMeta_License.TabIndex = 5
-        Me.txtMeta_License.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Auswahl
+        Me.txtMeta_License.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         '
         'lblMeta_License_Info
         '

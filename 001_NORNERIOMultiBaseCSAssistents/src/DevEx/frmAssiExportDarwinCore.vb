@@ -118,9 +118,9 @@ Public Class frmAssiExportDarwinCore
             ' Any state other than the database option checked, including neither option checked,
             ' yields Filter.
             If optDataBase.Checked Then
-                Return clsEnums.eDataSourceMode.DatenbankTabelle
+                Return clsEnums.eDataSourceMode.DataBase
             Else
-                Return clsEnums.eDataSourceMode.Filter
+                Return clsEnums.eDataSourceMode.ActiveFilter
             End If
         End Get
     End Property
@@ -139,12 +139,12 @@ Public Class frmAssiExportDarwinCore
         ' CC0 and BY show green, BY_NC shows orange, and every other value, including an unmatched
         ' one, shows red.
         Select Case MetaData_License
-            Case clsEnums.eCreativeCommonsLicense.CreativeCommons0,
-            clsEnums.eCreativeCommonsLicense.CreativeCommonsBY
+            Case clsEnums.eCreativeCommonsLicense.CC_0,
+            clsEnums.eCreativeCommonsLicense.CC_BY
                 lblMeta_License_Info.Text = "von GBIF akzeptiert"
                 lblMeta_License_Info.Appearance.ForeColor = Color.DarkGreen
 
-            Case clsEnums.eCreativeCommonsLicense.CreativeCommonsBY_NC
+            Case clsEnums.eCreativeCommonsLicense.CC_BY_NC
                 lblMeta_License_Info.Text = "von GBIF akzeptiert, jedoch nicht empfohlen"
                 lblMeta_License_Info.Appearance.ForeColor = Color.Orange
 
@@ -293,7 +293,7 @@ Public Class frmAssiExportDarwinCore
 
     Private Sub WizardControl_Help(sender As Object, e As EventArgs) Handles WizardControl.Help
         If _App Is Nothing Then Exit Sub
-        _App.System.ShowHelp(clsEnums.eHelpContext.ExportDarwinCore, "")
+        _App.System.ShowHelp(clsEnums.eHelpContext.Export_Darwin_Core, "")
     End Sub
 
     Private Sub txtMeta_License_ValueChanged(Sender As Object) Handles txtMeta_License.ValueChanged

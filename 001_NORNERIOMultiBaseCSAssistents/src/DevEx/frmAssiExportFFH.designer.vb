@@ -151,7 +151,7 @@ Partial Class frmAssiExportFFH
     Me.cboJahr.SelectOnFocus = True
     Me.cboJahr.Size = New System.Drawing.Size(426, 21)
     Me.cboJahr.TabIndex = 0
-    Me.cboJahr.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Combobox
+    Me.cboJahr.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
     '
     'cboBundesland
     '
@@ -175,7 +175,7 @@ Partial Class frmAssiExportFFH
     Me.cboBioGeoRegion.SelectOnFocus = True
     Me.cboBioGeoRegion.Size = New System.Drawing.Size(426, 21)
     Me.cboBioGeoRegion.TabIndex = 2
-    Me.cboBioGeoRegion.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Combobox
+    Me.cboBioGeoRegion.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
     '
     'txtArt
     '
@@ -222,7 +222,7 @@ Partial Class frmAssiExportFFH
     Me.cboBundesmonitoring.AccessibleRole = System.Windows.Forms.AccessibleRole.ComboBox
     Me.cboBundesmonitoring.Location = New System.Drawing.Point(26, 188)
     Me.cboBundesmonitoring.Name = "cboBundesmonitoring"
-    Me.cboBundesmonitoring.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Combobox
+    Me.cboBundesmonitoring.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
     Me.cboBundesmonitoring.Size = New System.Drawing.Size(616, 21)
     Me.cboBundesmonitoring.TabIndex = 6
     '
@@ -233,7 +233,7 @@ Partial Class frmAssiExportFFH
     Me.cboOnlyUsedUGs.AccessibleRole = System.Windows.Forms.AccessibleRole.ComboBox
     Me.cboOnlyUsedUGs.Location = New System.Drawing.Point(26, 213)
     Me.cboOnlyUsedUGs.Name = "cboOnlyUsedUGs"
-    Me.cboOnlyUsedUGs.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Combobox
+    Me.cboOnlyUsedUGs.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
     Me.cboOnlyUsedUGs.Size = New System.Drawing.Size(616, 21)
     Me.cboOnlyUsedUGs.TabIndex = 7
     '

@@ -272,7 +272,7 @@ Public Class frmAssiExportFFH
           Select Case Me._App.Database.DBMS 'Erloschene
             Case Enums.eDBMS.NativeX
               SQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=" & CInt(clsEnums.eZusatzinfo_FFH.Status_vorhanden).ToString & " AND CAST(Wert AS VARCHAR(MAX))='1')")
-            Case Enums.eDBMS.PostgreSQL
+            Case Enums.eDBMS.ePostGreSQL
               SQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=" & CInt(clsEnums.eZusatzinfo_FFH.Status_vorhanden).ToString & " AND to_char(Wert)='1')")
             Case Else
               SQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=" & CInt(clsEnums.eZusatzinfo_FFH.Status_vorhanden).ToString & " AND Wert='1')")
@@ -299,7 +299,7 @@ Public Class frmAssiExportFFH
           Select Case Me._App.Database.DBMS 'Erloschene
             Case Enums.eDBMS.NativeX
               SQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=" & CInt(clsEnums.eZusatzinfo_FFH.Status_vorhanden).ToString & " AND CAST(Wert AS VARCHAR(MAX))='1')")
-            Case Enums.eDBMS.PostgreSQL
+            Case Enums.eDBMS.ePostGreSQL
               SQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=" & CInt(clsEnums.eZusatzinfo_FFH.Status_vorhanden).ToString & " AND to_char(Wert)='1')")
             Case Else
               SQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=" & CInt(clsEnums.eZusatzinfo_FFH.Status_vorhanden).ToString & " AND Wert='1')")
@@ -361,7 +361,7 @@ Public Class frmAssiExportFFH
           Select Case Me._App.Database.DBMS 'Erloschene
             Case Enums.eDBMS.NativeX
               SQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=" & CInt(clsEnums.eZusatzinfo_FFH.Status_vorhanden).ToString & " AND CAST(Wert AS VARCHAR(MAX))='1')")
-            Case Enums.eDBMS.PostgreSQL
+            Case Enums.eDBMS.ePostGreSQL
               SQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=" & CInt(clsEnums.eZusatzinfo_FFH.Status_vorhanden).ToString & " AND to_char(Wert)='1')")
             Case Else
               SQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=" & CInt(clsEnums.eZusatzinfo_FFH.Status_vorhanden).ToString & " AND Wert='1')")
@@ -387,7 +387,7 @@ Public Class frmAssiExportFFH
           Select Case Me._App.Database.DBMS 'Erloschene
             Case Enums.eDBMS.NativeX
               SQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=" & CInt(clsEnums.eZusatzinfo_FFH.Status_vorhanden).ToString & " AND CAST(Wert AS VARCHAR(MAX))='1')")
-            Case Enums.eDBMS.PostgreSQL
+            Case Enums.eDBMS.ePostGreSQL
               SQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=" & CInt(clsEnums.eZusatzinfo_FFH.Status_vorhanden).ToString & " AND to_char(Wert)='1')")
             Case Else
               SQL.Append("tblGeometrie.GUID_Ort IN (SELECT DISTINCT GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=" & CInt(clsEnums.eZusatzinfo_FFH.Status_vorhanden).ToString & " AND Wert='1')")

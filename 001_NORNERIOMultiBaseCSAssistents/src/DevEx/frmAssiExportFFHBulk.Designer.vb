@@ -136,7 +136,7 @@ Namespace DevEx
       Me.cboBundesmonitoring.AccessibleName = "Nur Bundesmonitoring"
       Me.cboBundesmonitoring.Location = New System.Drawing.Point(24, 119)
       Me.cboBundesmonitoring.Name = "cboBundesmonitoring"
-      Me.cboBundesmonitoring.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.ComboBox
+      Me.cboBundesmonitoring.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
       Me.cboBundesmonitoring.Size = New System.Drawing.Size(478, 21)
       Me.cboBundesmonitoring.TabIndex = 3
       '

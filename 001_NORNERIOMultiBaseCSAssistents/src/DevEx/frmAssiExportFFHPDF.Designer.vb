@@ -143,7 +143,7 @@ Partial Class frmAssiExportFFHPDF
         Me.cboJahr.SelectOnFocus = True
         Me.cboJahr.Size = New System.Drawing.Size(366, 21)
         Me.cboJahr.TabIndex = 2
-        Me.cboJahr.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Combobox
+        Me.cboJahr.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         '
         'txtArt
         '
@@ -180,7 +180,7 @@ Partial Class frmAssiExportFFHPDF
         Me.cboExportMode.SelectOnFocus = True
         Me.cboExportMode.Size = New System.Drawing.Size(366, 21)
         Me.cboExportMode.TabIndex = 5
-        Me.cboExportMode.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Combobox
+        Me.cboExportMode.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         '
         'cboExportDocumentType
         '
@@ -193,7 +193,7 @@ Partial Class frmAssiExportFFHPDF
         Me.cboExportDocumentType.SelectOnFocus = True
         Me.cboExportDocumentType.Size = New System.Drawing.Size(366, 21)
         Me.cboExportDocumentType.TabIndex = 6
-        Me.cboExportDocumentType.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Combobox
+        Me.cboExportDocumentType.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         '
         'rootMain
         '

@@ -158,7 +158,7 @@ Partial Class frmAssiExportFFHShape
         Me.cboBundesmonitoring.AccessibleRole = System.Windows.Forms.AccessibleRole.ComboBox
         Me.cboBundesmonitoring.Location = New System.Drawing.Point(26, 138)
         Me.cboBundesmonitoring.Name = "cboBundesmonitoring"
-        Me.cboBundesmonitoring.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Combo
+        Me.cboBundesmonitoring.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         Me.cboBundesmonitoring.Size = New System.Drawing.Size(548, 21)
         Me.cboBundesmonitoring.TabIndex = 4
         '
@@ -169,7 +169,7 @@ Partial Class frmAssiExportFFHShape
         Me.cboCheckFFHData.AccessibleRole = System.Windows.Forms.AccessibleRole.ComboBox
         Me.cboCheckFFHData.Location = New System.Drawing.Point(26, 162)
         Me.cboCheckFFHData.Name = "cboCheckFFHData"
-        Me.cboCheckFFHData.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Combo
+        Me.cboCheckFFHData.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         Me.cboCheckFFHData.Size = New System.Drawing.Size(548, 21)
         Me.cboCheckFFHData.TabIndex = 5
         '

@@ -198,7 +198,7 @@ Public Class frmAssiExportFFHShape
 
         Cancel = False
         FileName = txtFileName.Value
-        DialogType = Eingabe.eDialogType.TextSpeichern
+        DialogType = Eingabe.eDialogType.SaveFileDialog
         Title = "FFH-Untersuchungsgebiete exportieren"
         FileFilter = "ESRI Shape-Dateien (*.shp)|*.shp|Geopackage-Dateien (*.gpkg)|*.gpkg"
         ' Me.FileName is the form property, not the ByRef parameter of the same name assigned

@@ -62,9 +62,9 @@ Public Class frmAssiExportFFHVerbreitung
             ' Index 0 is the "Aktueller Filter" item; any other index, including -1 for no
             ' selection, means the whole database.
             If rgDatenquelle.SelectedIndex = 0 Then
-                Return eDataSourceMode.FilteredDataset
+                Return eDataSourceMode.ActiveFilter
             Else
-                Return eDataSourceMode.CompleteDB
+                Return eDataSourceMode.DataBase
             End If
         End Get
     End Property

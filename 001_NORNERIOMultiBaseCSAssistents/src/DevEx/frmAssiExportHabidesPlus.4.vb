@@ -255,7 +255,7 @@ Namespace DevEx
             ' With no path entered, the dialog proposes Habides.xml. A path of only spaces counts
             ' as empty.
             If sFileName.Trim = "" Then sFileName = "Habides.xml"
-            DialogType = Standard.Controls.DevEx.Eingabe.eDialogType.SaveFile
+            DialogType = Standard.Controls.DevEx.Eingabe.eDialogType.SaveFileDialog
             Title = "Habides-Plus-Datei exportieren"
             FileFilter = "Habides-Plus-Datei (*.xml)|*.xml"
             FilterIndex = 1

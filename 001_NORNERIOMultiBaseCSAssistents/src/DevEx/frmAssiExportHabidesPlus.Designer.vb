@@ -701,7 +701,7 @@ Partial Public Class frmAssiExportHabidesPlus
     txtReferenznummer.Name = "txtReferenznummer"
     txtReferenznummer.Size = New System.Drawing.Size(429, 21)
     txtReferenznummer.TabIndex = 0
-    txtReferenznummer.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+    txtReferenznummer.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
     txtReferenznummer.Value = ""
     txtReferenznummerUser.AccessibleDescription = "Eigene Referenznummer des Nutzers."
     txtReferenznummerUser.AccessibleName = "Nutzer-Referenznummer"
@@ -713,7 +713,7 @@ Partial Public Class frmAssiExportHabidesPlus
     txtReferenznummerUser.Name = "txtReferenznummerUser"
     txtReferenznummerUser.Size = New System.Drawing.Size(429, 21)
     txtReferenznummerUser.TabIndex = 1
-    txtReferenznummerUser.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+    txtReferenznummerUser.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
     txtReferenznummerUser.Value = ""
     txtUserID.AccessibleDescription = "Kennung des Nutzers."
     txtUserID.AccessibleName = "Nutzer-ID"
@@ -725,7 +725,7 @@ Partial Public Class frmAssiExportHabidesPlus
     txtUserID.Name = "txtUserID"
     txtUserID.Size = New System.Drawing.Size(429, 21)
     txtUserID.TabIndex = 2
-    txtUserID.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+    txtUserID.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
     txtUserID.Value = ""
     txtGueltigVon.AccessibleDescription = "Erster Tag der Gültigkeit."
     txtGueltigVon.AccessibleName = "Gültig ab"
@@ -761,7 +761,7 @@ Partial Public Class frmAssiExportHabidesPlus
     txtBehoerde.Name = "txtBehoerde"
     txtBehoerde.Size = New System.Drawing.Size(429, 21)
     txtBehoerde.TabIndex = 5
-    txtBehoerde.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+    txtBehoerde.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
     txtBehoerde.Value = ""
     txtAnzahlMaxIndividuen.AccessibleDescription = "Höchstzahl der betroffenen Individuen."
     txtAnzahlMaxIndividuen.AccessibleName = "Individuen"
@@ -773,7 +773,7 @@ Partial Public Class frmAssiExportHabidesPlus
     txtAnzahlMaxIndividuen.Name = "txtAnzahlMaxIndividuen"
     txtAnzahlMaxIndividuen.Size = New System.Drawing.Size(429, 21)
     txtAnzahlMaxIndividuen.TabIndex = 0
-    txtAnzahlMaxIndividuen.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+    txtAnzahlMaxIndividuen.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
     txtAnzahlMaxIndividuen.Value = ""
     txtAnzahlMaxEier.AccessibleDescription = "Höchstzahl der betroffenen Eier."
     txtAnzahlMaxEier.AccessibleName = "Eier"
@@ -785,7 +785,7 @@ Partial Public Class frmAssiExportHabidesPlus
     txtAnzahlMaxEier.Name = "txtAnzahlMaxEier"
     txtAnzahlMaxEier.Size = New System.Drawing.Size(429, 21)
     txtAnzahlMaxEier.TabIndex = 1
-    txtAnzahlMaxEier.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+    txtAnzahlMaxEier.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
     txtAnzahlMaxEier.Value = ""
     txtAnzahlMaxNester.AccessibleDescription = "Höchstzahl der betroffenen Nester."
     txtAnzahlMaxNester.AccessibleName = "Nester"
@@ -797,7 +797,7 @@ Partial Public Class frmAssiExportHabidesPlus
     txtAnzahlMaxNester.Name = "txtAnzahlMaxNester"
     txtAnzahlMaxNester.Size = New System.Drawing.Size(429, 21)
     txtAnzahlMaxNester.TabIndex = 2
-    txtAnzahlMaxNester.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+    txtAnzahlMaxNester.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
     txtAnzahlMaxNester.Value = ""
     txtAnzahlMaxBrutstaetten.AccessibleDescription = "Höchstzahl der betroffenen Brutstätten."
     txtAnzahlMaxBrutstaetten.AccessibleName = "Brutstätten"
@@ -809,7 +809,7 @@ Partial Public Class frmAssiExportHabidesPlus
     txtAnzahlMaxBrutstaetten.Name = "txtAnzahlMaxBrutstaetten"
     txtAnzahlMaxBrutstaetten.Size = New System.Drawing.Size(429, 21)
     txtAnzahlMaxBrutstaetten.TabIndex = 3
-    txtAnzahlMaxBrutstaetten.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+    txtAnzahlMaxBrutstaetten.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
     txtAnzahlMaxBrutstaetten.Value = ""
     txtAnzahlMaxRastplaetze.AccessibleDescription = "Höchstzahl der betroffenen Rastplätze."
     txtAnzahlMaxRastplaetze.AccessibleName = "Rastplätze"
@@ -821,7 +821,7 @@ Partial Public Class frmAssiExportHabidesPlus
     txtAnzahlMaxRastplaetze.Name = "txtAnzahlMaxRastplaetze"
     txtAnzahlMaxRastplaetze.Size = New System.Drawing.Size(429, 21)
     txtAnzahlMaxRastplaetze.TabIndex = 4
-    txtAnzahlMaxRastplaetze.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+    txtAnzahlMaxRastplaetze.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
     txtAnzahlMaxRastplaetze.Value = ""
     txtAnzahlMaxAndere.AccessibleDescription = "Andere Einheit, in der die Höchstzahl angegeben wird."
     txtAnzahlMaxAndere.AccessibleName = "Andere (Einheit)"
@@ -833,7 +833,7 @@ Partial Public Class frmAssiExportHabidesPlus
     txtAnzahlMaxAndere.Name = "txtAnzahlMaxAndere"
     txtAnzahlMaxAndere.Size = New System.Drawing.Size(429, 21)
     txtAnzahlMaxAndere.TabIndex = 5
-    txtAnzahlMaxAndere.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+    txtAnzahlMaxAndere.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
     txtAnzahlMaxAndere.Value = ""
     txtAnzahlRealIndividuen.AccessibleDescription = "Zahl der tatsächlich betroffenen Individuen."
     txtAnzahlRealIndividuen.AccessibleName = "Individuen"
@@ -845,7 +845,7 @@ Partial Public Class frmAssiExportHabidesPlus
     txtAnzahlRealIndividuen.Name = "txtAnzahlRealIndividuen"
     txtAnzahlRealIndividuen.Size = New System.Drawing.Size(429, 21)
     txtAnzahlRealIndividuen.TabIndex = 0
-    txtAnzahlRealIndividuen.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+    txtAnzahlRealIndividuen.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
     txtAnzahlRealIndividuen.Value = ""
     txtAnzahlRealEier.AccessibleDescription = "Zahl der tatsächlich betroffenen Eier."
     txtAnzahlRealEier.AccessibleName = "Eier"
@@ -857,7 +857,7 @@ Partial Public Class frmAssiExportHabidesPlus
     txtAnzahlRealEier.Name = "txtAnzahlRealEier"
     txtAnzahlRealEier.Size = New System.Drawing.Size(429, 21)
     txtAnzahlRealEier.TabIndex = 1
-    txtAnzahlRealEier.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+    txtAnzahlRealEier.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
     txtAnzahlRealEier.Value = ""
     txtAnzahlRealNester.AccessibleDescription = "Zahl der tatsächlich betroffenen Nester."
     txtAnzahlRealNester.AccessibleName = "Nester"
@@ -869,7 +869,7 @@ Partial Public Class frmAssiExportHabidesPlus
     txtAnzahlRealNester.Name = "txtAnzahlRealNester"
     txtAnzahlRealNester.Size = New System.Drawing.Size(429, 21)
     txtAnzahlRealNester.TabIndex = 2
-    txtAnzahlRealNester.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+    txtAnzahlRealNester.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
     txtAnzahlRealNester.Value = ""
     txtAnzahlRealBrutstaetten.AccessibleDescription = "Zahl der tatsächlich betroffenen Brutstätten."
     txtAnzahlRealBrutstaetten.AccessibleName = "Brutstätten"
@@ -881,7 +881,7 @@ Partial Public Class frmAssiExportHabidesPlus
     txtAnzahlRealBrutstaetten.Name = "txtAnzahlRealBrutstaetten"
     txtAnzahlRealBrutstaetten.Size = New System.Drawing.Size(429, 21)
     txtAnzahlRealBrutstaetten.TabIndex = 3
-    txtAnzahlRealBrutstaetten.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+    txtAnzahlRealBrutstaetten.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
     txtAnzahlRealBrutstaetten.Value = ""
     txtAnzahlRealRastplaetze.AccessibleDescription = "Zahl der tatsächlich betroffenen Rastplätze."
     txtAnzahlRealRastplaetze.AccessibleName = "Rastplätze"
@@ -893,7 +893,7 @@ Partial Public Class frmAssiExportHabidesPlus
     txtAnzahlRealRastplaetze.Name = "txtAnzahlRealRastplaetze"
     txtAnzahlRealRastplaetze.Size = New System.Drawing.Size(429, 21)
     txtAnzahlRealRastplaetze.TabIndex = 4
-    txtAnzahlRealRastplaetze.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+    txtAnzahlRealRastplaetze.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
     txtAnzahlRealRastplaetze.Value = ""
     txtAnzahlRealAndere.AccessibleDescription = "Andere Einheit, in der die Zahl angegeben wird."
     txtAnzahlRealAndere.AccessibleName = "Andere (Einheit)"
@@ -905,7 +905,7 @@ Partial Public Class frmAssiExportHabidesPlus
     txtAnzahlRealAndere.Name = "txtAnzahlRealAndere"
     txtAnzahlRealAndere.Size = New System.Drawing.Size(429, 21)
     txtAnzahlRealAndere.TabIndex = 5
-    txtAnzahlRealAndere.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+    txtAnzahlRealAndere.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
     txtAnzahlRealAndere.Value = ""
     chkAllBirdSpecies.AccessibleDescription = "Erfasst alle Vogelarten statt einer Auswahl."
     chkAllBirdSpecies.AccessibleName = "Diese Abweichung betrifft alle Vogelarten"
@@ -943,21 +943,21 @@ Partial Public Class frmAssiExportHabidesPlus
     txtBernerAbkommen.AccessibleName = "Anforderungen des Berner Übereinkommens erfüllt"
     txtBernerAbkommen.Location = New System.Drawing.Point(26, 38)
     txtBernerAbkommen.Name = "txtBernerAbkommen"
-    txtBernerAbkommen.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.CheckBox
+    txtBernerAbkommen.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
     txtBernerAbkommen.Size = New System.Drawing.Size(616, 21)
     txtBernerAbkommen.TabIndex = 0
     txtVSRL.AccessibleDescription = "Bestaetigt, dass die Abweichung der EU-Vogelschutzrichtlinie entspricht."
     txtVSRL.AccessibleName = "Anforderungen der EU-Vogelschutzrichtlinie erfüllt"
     txtVSRL.Location = New System.Drawing.Point(26, 113)
     txtVSRL.Name = "txtVSRL"
-    txtVSRL.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.CheckBox
+    txtVSRL.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
     txtVSRL.Size = New System.Drawing.Size(616, 21)
     txtVSRL.TabIndex = 1
     txtKeineAlternative.AccessibleDescription = "Bestaetigt, dass es keine zufriedenstellende Alternative gibt."
     txtKeineAlternative.AccessibleName = "Keine zufriedenstellende Alternative"
     txtKeineAlternative.Location = New System.Drawing.Point(26, 263)
     txtKeineAlternative.Name = "txtKeineAlternative"
-    txtKeineAlternative.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.CheckBox
+    txtKeineAlternative.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
     txtKeineAlternative.Size = New System.Drawing.Size(616, 21)
     txtKeineAlternative.TabIndex = 3
     lblAnforderungen.AccessibleDescription = "Erläutert, wann die folgenden Anforderungen nachzuweisen sind."

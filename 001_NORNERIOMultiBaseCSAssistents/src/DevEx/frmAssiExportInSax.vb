@@ -66,9 +66,9 @@ Public Class frmAssiExportInSax
             ' including no selection, exports the current filter. Reordering the items flips this
             ' mapping.
             If rgDatenquelle.SelectedIndex = 1 Then
-                Return BaseClasses.clsEnums.eDataSourceMode.DatabaseTable
+                Return BaseClasses.clsEnums.eDataSourceMode.DataBase
             Else
-                Return BaseClasses.clsEnums.eDataSourceMode.CurrentFilter
+                Return BaseClasses.clsEnums.eDataSourceMode.ActiveFilter
             End If
         End Get
     End Property

@@ -62,11 +62,11 @@ Partial Public Class frmAssiExportMBCS
         Get
             ' If neither option is checked, the mode is Beides.
             If optDataBase.Checked = True Then
-                Return clsEnums.eDataSourceMode.Datenbank
+                Return clsEnums.eDataSourceMode.DataBase
             ElseIf optNoData.Checked = True Then
-                Return clsEnums.eDataSourceMode.NoData
+                Return clsEnums.eDataSourceMode.EmptyDataBase
             Else
-                Return clsEnums.eDataSourceMode.Beides
+                Return clsEnums.eDataSourceMode.DataBase
             End If
         End Get
     End Property
@@ -278,7 +278,7 @@ Partial Public Class frmAssiExportMBCS
         Get
             ' Deleted observations are never exported when the data source is NoData, even if the
             ' box is checked.
-            Return Me.chkExportDeleted.Checked AndAlso Me.DataSourceModus <> clsEnums.eDataSourceMode.NoData
+            Return Me.chkExportDeleted.Checked AndAlso Me.DataSourceModus <> clsEnums.eDataSourceMode.EmptyDataBase
         End Get
     End Property
 

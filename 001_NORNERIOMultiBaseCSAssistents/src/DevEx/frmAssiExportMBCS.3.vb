@@ -147,7 +147,7 @@ Partial Public Class frmAssiExportMBCS
     Me.chkExportDocuments_Files.Checked = CBool(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "ExportDocuments_ToFile", "0"))
     With txtExportDocuments_FilesOnline
       .Clear()
-      .Type = Eingabe.eType.OptionBoxen
+      .Type = Eingabe.eType.Textbox
       .AddItem("0", "Nein")
       .AddItem("1", "Ja")
       ' Reads the same setting as chkExportDocuments_Files, so the Ja/Nein box starts in step with
@@ -252,7 +252,7 @@ Partial Public Class frmAssiExportMBCS
     Dim _MarkedText As String = ""
 
     ' Outside Datenbank mode the marked-count labels gain "verwendete und ".
-    If DataSourceModus = clsEnums.eDataSourceMode.Datenbank Then
+    If DataSourceModus = clsEnums.eDataSourceMode.DataBase Then
       _MarkedText = ""
     Else
       _MarkedText = "verwendete und "

@@ -67,7 +67,7 @@ Partial Public Class frmAssiExportMBCS
             Case eMBCEExportModus.File
                 Me.Text = "Export als MultiBaseCS Datenbank"
                 WizardControl.FolgeseiteSetzen(Page_Datasource, Page_Filename)
-                If DataSourceModus = eDataSourceMode.ExportOnline Then
+                If DataSourceModus = eDataSourceMode.DataBase Then
                     WizardControl.FolgeseiteSetzen(Page_Filename, Page_MasterData)
                 Else
                     WizardControl.FolgeseiteSetzen(Page_Filename, Page_Properties)
@@ -76,7 +76,7 @@ Partial Public Class frmAssiExportMBCS
             Case eMBCEExportModus.Online
                 Me.Text = "Export in den MultiBaseCS Online-Speicher"
                 WizardControl.FolgeseiteSetzen(Page_Datasource, Page_OnlineData)
-                If DataSourceModus = eDataSourceMode.ExportOnline Then
+                If DataSourceModus = eDataSourceMode.DataBase Then
                     WizardControl.FolgeseiteSetzen(Page_OnlineData, Page_MasterData)
                 Else
                     WizardControl.FolgeseiteSetzen(Page_OnlineData, Page_Properties)

@@ -65,7 +65,7 @@ Partial Public Class frmAssiExportMBCS
             If Not sFileName.EndsWith("\") Then sFileName &= "\"
             sFileName &= Now.ToString("yyyy-MM-dd") & "_MBCS_Export.mbs"
         End If
-        DialogType = Eingabe.eDialogType.SaveFile
+        DialogType = Eingabe.eDialogType.SaveFileDialog
         Title = "MultiBaseCS-Datenbank exportieren"
         If optXML.Checked Then
             FileFilter = "Extensible Markup Language-Datei (*.xml)|*.xml"
@@ -173,11 +173,11 @@ Partial Public Class frmAssiExportMBCS
         If _App Is Nothing Then Exit Sub
         Select Case Me.MBCEExportModus
             Case eMBCEExportModus.File
-                _App.System.ShowHelp(clsEnums.eHelpContext.Assi_ExportMBS, "")
+                _App.System.ShowHelp(clsEnums.eHelpContext.Export_MultiBaseCS_Datenbank, "")
             Case eMBCEExportModus.Online
-                _App.System.ShowHelp(clsEnums.eHelpContext.Assi_ExportMBSOnline, "")
+                _App.System.ShowHelp(clsEnums.eHelpContext.Export_MultiBaseCS_Online_Speicher, "")
             Case Else
-                _App.System.ShowHelp(clsEnums.eHelpContext.Assi_ExportMBS, "")
+                _App.System.ShowHelp(clsEnums.eHelpContext.Export_MultiBaseCS_Datenbank, "")
         End Select
     End Sub
 
@@ -193,7 +193,7 @@ Partial Public Class frmAssiExportMBCS
             If Not sFileName.EndsWith("\") Then sFileName &= "\"
             sFileName &= Now.ToString("yyyy-MM-dd") & "_MBCS_Export.mbfilesx"
         End If
-        DialogType = Eingabe.eDialogType.SaveFile
+        DialogType = Eingabe.eDialogType.SaveFileDialog
         Title = "MultiBaseCS Bilder & Dokumente exportieren"
         FileFilter = "MultiBaseCS Bilder & Dokumente Datei (*.mbfilesx)|*.mbfilesx"
         If sFileName.Trim <> "" Then FilterIndex = 1

@@ -714,7 +714,7 @@ Partial Class frmAssiExportMBCS
         Me.txtExportDocuments_FilesOnline.SelectOnFocus = True
         Me.txtExportDocuments_FilesOnline.Size = New System.Drawing.Size(616, 21)
         Me.txtExportDocuments_FilesOnline.TabIndex = 4
-        Me.txtExportDocuments_FilesOnline.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Combo
+        Me.txtExportDocuments_FilesOnline.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         '
         'txtDocuments_FilesOnline
         '
@@ -1412,7 +1412,7 @@ Partial Class frmAssiExportMBCS
         Me.cboFFHZeitraumVon.Name = "cboFFHZeitraumVon"
         Me.cboFFHZeitraumVon.Size = New System.Drawing.Size(130, 21)
         Me.cboFFHZeitraumVon.TabIndex = 4
-        Me.cboFFHZeitraumVon.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Combo
+        Me.cboFFHZeitraumVon.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         Me.cboFFHZeitraumVon.Value = ""
         '
         'cboFFHZeitraumBis
@@ -1425,7 +1425,7 @@ Partial Class frmAssiExportMBCS
         Me.cboFFHZeitraumBis.Name = "cboFFHZeitraumBis"
         Me.cboFFHZeitraumBis.Size = New System.Drawing.Size(157, 21)
         Me.cboFFHZeitraumBis.TabIndex = 5
-        Me.cboFFHZeitraumBis.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Combo
+        Me.cboFFHZeitraumBis.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         Me.cboFFHZeitraumBis.Value = ""
         '
         'chkFFHBundesland

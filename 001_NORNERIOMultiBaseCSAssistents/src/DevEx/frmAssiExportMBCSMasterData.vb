@@ -736,11 +736,11 @@ Public Class frmAssiExportMBCSMasterData
 
 		Select Case MBCEExportModus
 			Case eMBCEExportModus.File
-				_App.System.ShowHelp(clsEnums.eHelpContext.dlgBackupSave, "")
+				_App.System.ShowHelp(clsEnums.eHelpContext.SQL_Server_Datenbanksicherung, "")
 			Case eMBCEExportModus.Online
-				_App.System.ShowHelp(clsEnums.eHelpContext.dlgExportMBCEFile, "")
+				_App.System.ShowHelp(clsEnums.eHelpContext.Export_MultiBaseCS_Datenbank, "")
 			Case Else
-				_App.System.ShowHelp(clsEnums.eHelpContext.dlgBackupSave, "")
+				_App.System.ShowHelp(clsEnums.eHelpContext.SQL_Server_Datenbanksicherung, "")
 		End Select
 
 	End Sub

@@ -242,7 +242,7 @@ Partial Class frmAssiExportMDBBatBase
         Me.cboZeitraumModus.SelectOnFocus = True
         Me.cboZeitraumModus.Size = New System.Drawing.Size(396, 21)
         Me.cboZeitraumModus.TabIndex = 0
-        Me.cboZeitraumModus.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Combo
+        Me.cboZeitraumModus.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         '
         'txtWinterStart
         '

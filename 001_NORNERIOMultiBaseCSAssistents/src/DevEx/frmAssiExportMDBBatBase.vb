@@ -26,7 +26,7 @@ Public Class frmAssiExportMDBBatBase
             If Me.optDataBase.Checked Then
                 Return eDataSourceMode.Database
             Else
-                Return eDataSourceMode.CurrentFilter
+                Return eDataSourceMode.ActiveFilter
             End If
         End Get
     End Property
@@ -198,7 +198,7 @@ Public Class frmAssiExportMDBBatBase
     End Sub
 
     Private Sub WizardControl_Help(sender As Object, e As EventArgs) Handles WizardControl.Help
-        _App.System.ShowHelp(eHelpContext.frmAssiExportMDBBatBase, "")
+        _App.System.ShowHelp(eHelpContext.Export_Auswertungsdatenbank_BatBase, "")
     End Sub
 
     Private Sub WizardControl_Cancel(sender As Object, e As EventArgs) Handles WizardControl.Cancel

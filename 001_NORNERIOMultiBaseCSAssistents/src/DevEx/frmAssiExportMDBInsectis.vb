@@ -25,9 +25,9 @@ Public Class frmAssiExportMDBInsectis
             ' Index 1 is the "Gesamte Datenbank" item; any other index, including no selection,
             ' means the current filter.
             If rgDatenquelle.SelectedIndex = 1 Then
-                Return MultiBaseCS.BaseClasses.clsEnums.eDataSourceMode.Whole
+                Return MultiBaseCS.BaseClasses.clsEnums.eDataSourceMode.DataBase
             Else
-                Return MultiBaseCS.BaseClasses.clsEnums.eDataSourceMode.Filtered
+                Return MultiBaseCS.BaseClasses.clsEnums.eDataSourceMode.ActiveFilter
             End If
         End Get
     End Property
@@ -105,7 +105,7 @@ Public Class frmAssiExportMDBInsectis
         Cancel = False
         ' The dialog opens on the current entry and asks before overwriting an existing file.
         FileName = txtFileName.Value
-        DialogType = eDialogType.Save
+        DialogType = eDialogType.SaveFileDialog
         Title = "Microsoft Access-Datenbank exportieren"
         OverwritePromt = True
         FileFilter = "Microsoft Access-Datenbank (*.mdb)|*.mdb"

@@ -696,7 +696,7 @@ Public Class frmAssiExportMap
     End Sub
     Private Sub WizardControl_Help(ByVal sender As Object, ByVal e As EventArgs) Handles WizardControl.Help
         If _App Is Nothing Then Exit Sub
-        _App.System.ShowHelp(clsEnums.eHelpContext.AssistentExportKarteStep3, "")
+        _App.System.ShowHelp(clsEnums.eHelpContext.Karte_exportieren, "")
     End Sub
 
 

@@ -363,7 +363,7 @@ Partial Class frmAssiExportMark
         Me.cboUseAllDataFromRingnummer.Name = "cboUseAllDataFromRingnummer"
         Me.cboUseAllDataFromRingnummer.SelectOnFocus = True
         Me.cboUseAllDataFromRingnummer.AllowedChars = ""
-        Me.cboUseAllDataFromRingnummer.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Numeric
+        Me.cboUseAllDataFromRingnummer.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         Me.cboUseAllDataFromRingnummer.Size = New System.Drawing.Size(548, 20)
         Me.cboUseAllDataFromRingnummer.TabIndex = 2
         '
@@ -376,7 +376,7 @@ Partial Class frmAssiExportMark
         Me.cboUseHalbjahre.Name = "cboUseHalbjahre"
         Me.cboUseHalbjahre.SelectOnFocus = True
         Me.cboUseHalbjahre.AllowedChars = ""
-        Me.cboUseHalbjahre.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Numeric
+        Me.cboUseHalbjahre.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         Me.cboUseHalbjahre.Size = New System.Drawing.Size(548, 20)
         Me.cboUseHalbjahre.TabIndex = 3
         '
@@ -482,7 +482,7 @@ Partial Class frmAssiExportMark
         Me.cboBeringung.SelectOnFocus = True
         Me.cboBeringung.Size = New System.Drawing.Size(396, 21)
         Me.cboBeringung.TabIndex = 0
-        Me.cboBeringung.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Numeric
+        Me.cboBeringung.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'cboWiederfund
         '
@@ -495,7 +495,7 @@ Partial Class frmAssiExportMark
         Me.cboWiederfund.SelectOnFocus = True
         Me.cboWiederfund.Size = New System.Drawing.Size(396, 21)
         Me.cboWiederfund.TabIndex = 1
-        Me.cboWiederfund.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Numeric
+        Me.cboWiederfund.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'cboBeringungZuWiederfund
         '
@@ -508,7 +508,7 @@ Partial Class frmAssiExportMark
         Me.cboBeringungZuWiederfund.SelectOnFocus = True
         Me.cboBeringungZuWiederfund.Size = New System.Drawing.Size(396, 21)
         Me.cboBeringungZuWiederfund.TabIndex = 2
-        Me.cboBeringungZuWiederfund.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Numeric
+        Me.cboBeringungZuWiederfund.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'cboZeitraumModus
         '
@@ -521,7 +521,7 @@ Partial Class frmAssiExportMark
         Me.cboZeitraumModus.SelectOnFocus = True
         Me.cboZeitraumModus.Size = New System.Drawing.Size(396, 21)
         Me.cboZeitraumModus.TabIndex = 3
-        Me.cboZeitraumModus.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Numeric
+        Me.cboZeitraumModus.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'txtWinterStart
         '

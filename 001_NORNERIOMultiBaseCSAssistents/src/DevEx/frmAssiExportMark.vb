@@ -24,9 +24,9 @@ Public Class frmAssiExportMark
             ' Any state other than optDataBase checked counts as the current filter. optFilter is
             ' checked by default.
             If optDataBase.Checked Then
-                Return clsEnums.eDataSourceMode.dsmDataBase
+                Return clsEnums.eDataSourceMode.DataBase
             Else
-                Return clsEnums.eDataSourceMode.dsmFilter
+                Return clsEnums.eDataSourceMode.ActiveFilter
             End If
         End Get
     End Property
@@ -292,7 +292,7 @@ Public Class frmAssiExportMark
     Private Sub txtFileName_FileDialog(ByRef Cancel As Boolean, ByRef DialogType As Eingabe.eDialogType, ByRef Title As String, ByRef FileFilter As String, ByRef FilterIndex As Integer, ByRef FileName As String, ByRef OverwritePromt As Boolean) Handles txtFileName.FileDialog
         Cancel = False
         FileName = txtFileName.Value
-        DialogType = Eingabe.eDialogType.dtSave
+        DialogType = Eingabe.eDialogType.SaveFileDialog
         Title = "Mark-Datei exportieren"
         ' The save dialog itself asks before an existing file is overwritten.
         OverwritePromt = True
@@ -331,7 +331,7 @@ Public Class frmAssiExportMark
 
     Private Sub WizardControl_Help(ByVal sender As Object, ByVal e As System.EventArgs) Handles WizardControl.Help
 
-        _App.System.ShowHelp(clsEnums.eHelpContext.hittGenerateShortList, "")
+        _App.System.ShowHelp(clsEnums.eHelpContext.Export_Mark_Datei_BatBase, "")
 
     End Sub
 

@@ -207,7 +207,7 @@ Partial Class frmAssiExportNaturgucker
         Me.cboStoreLoginData.Name = "cboStoreLoginData"
         Me.cboStoreLoginData.SelectOnFocus = True
         Me.cboStoreLoginData.AllowedChars = ""
-        Me.cboStoreLoginData.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Combobox
+        Me.cboStoreLoginData.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         Me.cboStoreLoginData.Size = New System.Drawing.Size(438, 20)
         Me.cboStoreLoginData.TabIndex = 2
         '

@@ -33,9 +33,9 @@ Public Class frmAssiExportNaturgucker
             ' Index 1 is "Gesamte Datenbank"; any other index, including no selection, exports the
             ' current filter.
             If rgDatenquelle.SelectedIndex = 1 Then
-                Return eDataSourceMode.all
+                Return eDataSourceMode.DataBase
             Else
-                Return eDataSourceMode.visible
+                Return eDataSourceMode.ActiveFilter
             End If
         End Get
     End Property

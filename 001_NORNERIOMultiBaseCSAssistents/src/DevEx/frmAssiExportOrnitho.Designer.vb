@@ -267,7 +267,7 @@ Partial Class frmAssiExportOrnitho
         Me.cboStoreLoginData.Name = "cboStoreLoginData"
         Me.cboStoreLoginData.SelectOnFocus = True
         Me.cboStoreLoginData.AllowedChars = ""
-        Me.cboStoreLoginData.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Liste
+        Me.cboStoreLoginData.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
         Me.cboStoreLoginData.Size = New System.Drawing.Size(362, 20)
         Me.cboStoreLoginData.TabIndex = 2
         '

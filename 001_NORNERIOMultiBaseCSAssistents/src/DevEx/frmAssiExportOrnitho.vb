@@ -75,7 +75,7 @@ Public Class frmAssiExportOrnitho
         Get
             ' Only index 1, "Gesamte Datenbank", selects the whole database. Every other index,
             ' including no selection, falls back to the current filter.
-            Return If(rgDatenquelle.SelectedIndex = 1, clsEnums.eDataSourceMode.Database, clsEnums.eDataSourceMode.AktuellerFilter)
+            Return If(rgDatenquelle.SelectedIndex = 1, clsEnums.eDataSourceMode.Database, clsEnums.eDataSourceMode.ActiveFilter)
         End Get
     End Property
 

@@ -41,9 +41,9 @@ Partial Public Class frmAssiExportShape
     Public ReadOnly Property DataSourceModus As clsEnums.eDataSourceMode
         Get
             If optDataBase.Checked Then
-                Return clsEnums.eDataSourceMode.Datenbank
+                Return clsEnums.eDataSourceMode.DataBase
             Else
-                Return clsEnums.eDataSourceMode.Liste
+                Return clsEnums.eDataSourceMode.DataBase
             End If
         End Get
     End Property
@@ -486,7 +486,7 @@ Partial Public Class frmAssiExportShape
             txtBatBase_ZentralY.Value = .Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "BatBase_ZentralY", "")
 
             ' Without a saved value, the coordinate system is WGS84.
-            cboEPSG.EPSG = CInt(.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "EPSG", clsCoordinateSystems.eKnownEPSGSystems.WGS84))
+            cboEPSG.EPSG = CInt(.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "EPSG", clsCoordinateSystems.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84))
 
             chkBatBase_UseAllDataFromRingnummer.Checked = CBool(.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "BatBase_UseAllDataFromRingnummer", True))
             chkBatBase_Zentralpunkt.Checked = CBool(.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "BatBase_Zentralpunkt", False))

@@ -63,7 +63,7 @@ Partial Public Class frmAssiExportShape
         ' overwrite prompt.
         Cancel = False
         FileName = Me.txtShapeFile.Value
-        DialogType = Eingabe.eDialogType.Speichern
+        DialogType = Eingabe.eDialogType.SaveFileDialog
 
         Select Case Me.Type
             Case eExportAssiType.XML_Beobachtungen_GML

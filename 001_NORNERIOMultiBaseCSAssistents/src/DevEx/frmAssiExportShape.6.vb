@@ -149,32 +149,32 @@ Partial Public Class frmAssiExportShape
 
     Select Case Type
       Case eExportAssiType.Excel_Beobachtungen
-        _App.System.ShowHelp(BaseClasses.clsEnums.eHelpContext.Standard_Export_ExcelXml_ExportAssi, "")
+        _App.System.ShowHelp(BaseClasses.clsEnums.eHelpContext.Export_Microsoft_Excel, "")
       Case eExportAssiType.MDB_Beobachtungen
-        _App.System.ShowHelp(BaseClasses.clsEnums.eHelpContext.GUI_Export_AccessDb, "")
+        _App.System.ShowHelp(BaseClasses.clsEnums.eHelpContext.Export_Microsoft_Access, "")
       Case eExportAssiType.XML_Beobachtungen_GML
-        _App.System.ShowHelp(BaseClasses.clsEnums.eHelpContext.Standard_Export_Xml_Gml, "")
+        _App.System.ShowHelp(BaseClasses.clsEnums.eHelpContext.Export_GML_Datei, "")
       Case eExportAssiType.XML_Beobachtungen_KML
-        _App.System.ShowHelp(BaseClasses.clsEnums.eHelpContext.Standard_Export_Xml_Kml, "")
+        _App.System.ShowHelp(BaseClasses.clsEnums.eHelpContext.Export_KML_Datei, "")
       Case eExportAssiType.XML_Beobachtungen_XML
-        _App.System.ShowHelp(BaseClasses.clsEnums.eHelpContext.Standard_Export_Xml_Xml, "")
+        _App.System.ShowHelp(BaseClasses.clsEnums.eHelpContext.Export_XML_Datei, "")
       Case eExportAssiType.XML_Beobachtungen_FloraMV
-        _App.System.ShowHelp(BaseClasses.clsEnums.eHelpContext.Standard_Export_Xml_FloraMV, "")
+        _App.System.ShowHelp(BaseClasses.clsEnums.eHelpContext.Export_FloraMV, "")
       Case eExportAssiType.XML_Beobachtungen_FlorWin
-        _App.System.ShowHelp(BaseClasses.clsEnums.eHelpContext.Standard_Export_Xml_Florwin, "")
+        _App.System.ShowHelp(BaseClasses.clsEnums.eHelpContext.Export_FlorWin, "")
       Case eExportAssiType.XML_Beobachtungen_Ornitho
-        _App.System.ShowHelp(BaseClasses.clsEnums.eHelpContext.Standard_Export_Xml_Ornitho, "")
+        _App.System.ShowHelp(BaseClasses.clsEnums.eHelpContext.Export_Ornitho_XML, "")
       Case eExportAssiType.Shape_Raster
-        _App.System.ShowHelp(BaseClasses.clsEnums.eHelpContext.Standard_Export_Shp_Raster, "")
+        _App.System.ShowHelp(BaseClasses.clsEnums.eHelpContext.Export_Raster_Shape_Datei, "")
       Case eExportAssiType.Shape_BatBase
         _App.System.ShowHelp(BaseClasses.clsEnums.eHelpContext.Fledermäuse_Export_ShapeFile, "")
       Case eExportAssiType.XML_Beobachtungen_GPX, eExportAssiType.XML_Beobachtungen_Samson, _
            eExportAssiType.PictureDocuments, eExportAssiType.GeoPackage_Beobachtungen, _
            eExportAssiType.GeoPackage_Orte
         ' These export types all share the GPX help topic.
-        _App.System.ShowHelp(BaseClasses.clsEnums.eHelpContext.Standard_Export_Gpx, "")
+        _App.System.ShowHelp(BaseClasses.clsEnums.eHelpContext.Orte_exportieren, "")
       Case Else
-        _App.System.ShowHelp(BaseClasses.clsEnums.eHelpContext.GUI_AssiData_Export, "")
+        _App.System.ShowHelp(BaseClasses.clsEnums.eHelpContext.Exportfunktionen, "")
     End Select
   End Sub
 

@@ -437,7 +437,7 @@ Partial Class frmAssiExportShape
         Me.cboZeitraumModus.Name = "cboZeitraumModus"
         Me.cboZeitraumModus.Size = New System.Drawing.Size(438, 21)
         Me.cboZeitraumModus.TabIndex = 0
-        Me.cboZeitraumModus.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Combo
+        Me.cboZeitraumModus.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         Me.cboZeitraumModus.Value = ""
         '
         'txtWinterStart
@@ -450,7 +450,7 @@ Partial Class frmAssiExportShape
         Me.txtWinterStart.Name = "txtWinterStart"
         Me.txtWinterStart.Size = New System.Drawing.Size(438, 21)
         Me.txtWinterStart.TabIndex = 1
-        Me.txtWinterStart.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Normal
+        Me.txtWinterStart.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         Me.txtWinterStart.Value = ""
         '
         'txtWinterEnde
@@ -463,7 +463,7 @@ Partial Class frmAssiExportShape
         Me.txtWinterEnde.Name = "txtWinterEnde"
         Me.txtWinterEnde.Size = New System.Drawing.Size(438, 21)
         Me.txtWinterEnde.TabIndex = 2
-        Me.txtWinterEnde.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Normal
+        Me.txtWinterEnde.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         Me.txtWinterEnde.Value = ""
         '
         'cboBeringung
@@ -476,7 +476,7 @@ Partial Class frmAssiExportShape
         Me.cboBeringung.Name = "cboBeringung"
         Me.cboBeringung.Size = New System.Drawing.Size(438, 21)
         Me.cboBeringung.TabIndex = 3
-        Me.cboBeringung.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Combo
+        Me.cboBeringung.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         Me.cboBeringung.Value = ""
         '
         'cboWiederfund
@@ -489,7 +489,7 @@ Partial Class frmAssiExportShape
         Me.cboWiederfund.Name = "cboWiederfund"
         Me.cboWiederfund.Size = New System.Drawing.Size(438, 21)
         Me.cboWiederfund.TabIndex = 4
-        Me.cboWiederfund.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Combo
+        Me.cboWiederfund.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         Me.cboWiederfund.Value = ""
         '
         'rootDataFilter
@@ -623,7 +623,7 @@ Partial Class frmAssiExportShape
         Me.txtLayerName.Name = "txtLayerName"
         Me.txtLayerName.Size = New System.Drawing.Size(503, 21)
         Me.txtLayerName.TabIndex = 1
-        Me.txtLayerName.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Normal
+        Me.txtLayerName.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         Me.txtLayerName.Value = ""
         '
         'chkAddWorkerItems
@@ -785,7 +785,7 @@ Partial Class frmAssiExportShape
         Me.txtJahrVon.Name = "txtJahrVon"
         Me.txtJahrVon.Size = New System.Drawing.Size(503, 21)
         Me.txtJahrVon.TabIndex = 0
-        Me.txtJahrVon.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Normal
+        Me.txtJahrVon.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         Me.txtJahrVon.Value = ""
         '
         'txtJahrBis
@@ -798,7 +798,7 @@ Partial Class frmAssiExportShape
         Me.txtJahrBis.Name = "txtJahrBis"
         Me.txtJahrBis.Size = New System.Drawing.Size(503, 21)
         Me.txtJahrBis.TabIndex = 1
-        Me.txtJahrBis.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Normal
+        Me.txtJahrBis.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         Me.txtJahrBis.Value = ""
         '
         'rootTransponiert
@@ -985,7 +985,7 @@ Partial Class frmAssiExportShape
         Me.txtBatBase_ZentralX.Name = "txtBatBase_ZentralX"
         Me.txtBatBase_ZentralX.Size = New System.Drawing.Size(438, 21)
         Me.txtBatBase_ZentralX.TabIndex = 1
-        Me.txtBatBase_ZentralX.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Normal
+        Me.txtBatBase_ZentralX.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         Me.txtBatBase_ZentralX.Value = ""
         '
         'txtBatBase_ZentralY
@@ -998,7 +998,7 @@ Partial Class frmAssiExportShape
         Me.txtBatBase_ZentralY.Name = "txtBatBase_ZentralY"
         Me.txtBatBase_ZentralY.Size = New System.Drawing.Size(438, 21)
         Me.txtBatBase_ZentralY.TabIndex = 2
-        Me.txtBatBase_ZentralY.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Normal
+        Me.txtBatBase_ZentralY.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         Me.txtBatBase_ZentralY.Value = ""
         '
         'txtBatBase_Exportmodus
@@ -1011,7 +1011,7 @@ Partial Class frmAssiExportShape
         Me.txtBatBase_Exportmodus.Name = "txtBatBase_Exportmodus"
         Me.txtBatBase_Exportmodus.Size = New System.Drawing.Size(438, 21)
         Me.txtBatBase_Exportmodus.TabIndex = 3
-        Me.txtBatBase_Exportmodus.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Combo
+        Me.txtBatBase_Exportmodus.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         Me.txtBatBase_Exportmodus.Value = ""
         '
         'chkBatBase_UseAllDataFromRingnummer
@@ -1271,7 +1271,7 @@ Partial Class frmAssiExportShape
         Me.cboBuffer.Name = "cboBuffer"
         Me.cboBuffer.Size = New System.Drawing.Size(503, 21)
         Me.cboBuffer.TabIndex = 0
-        Me.cboBuffer.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Zahl
+        Me.cboBuffer.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         Me.cboBuffer.Value = ""
         '
         'rootVerbreitung
@@ -1339,7 +1339,7 @@ Partial Class frmAssiExportShape
         Me.cboRaster_Raster.Name = "cboRaster_Raster"
         Me.cboRaster_Raster.Size = New System.Drawing.Size(503, 21)
         Me.cboRaster_Raster.TabIndex = 0
-        Me.cboRaster_Raster.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Combo
+        Me.cboRaster_Raster.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         Me.cboRaster_Raster.Value = ""
         '
         'cboRasterGenauigkeit_Raster
@@ -1352,7 +1352,7 @@ Partial Class frmAssiExportShape
         Me.cboRasterGenauigkeit_Raster.Name = "cboRasterGenauigkeit_Raster"
         Me.cboRasterGenauigkeit_Raster.Size = New System.Drawing.Size(503, 21)
         Me.cboRasterGenauigkeit_Raster.TabIndex = 1
-        Me.cboRasterGenauigkeit_Raster.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Combo
+        Me.cboRasterGenauigkeit_Raster.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         Me.cboRasterGenauigkeit_Raster.Value = ""
         '
         'cboRasterModus_Raster
@@ -1365,7 +1365,7 @@ Partial Class frmAssiExportShape
         Me.cboRasterModus_Raster.Name = "cboRasterModus_Raster"
         Me.cboRasterModus_Raster.Size = New System.Drawing.Size(503, 21)
         Me.cboRasterModus_Raster.TabIndex = 2
-        Me.cboRasterModus_Raster.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Combo
+        Me.cboRasterModus_Raster.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         Me.cboRasterModus_Raster.Value = ""
         '
         'rootRaster
@@ -1456,7 +1456,7 @@ Partial Class frmAssiExportShape
         Me.cboRasterGenauigkeit_Beobachtungen.Name = "cboRasterGenauigkeit_Beobachtungen"
         Me.cboRasterGenauigkeit_Beobachtungen.Size = New System.Drawing.Size(503, 21)
         Me.cboRasterGenauigkeit_Beobachtungen.TabIndex = 0
-        Me.cboRasterGenauigkeit_Beobachtungen.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Combo
+        Me.cboRasterGenauigkeit_Beobachtungen.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         Me.cboRasterGenauigkeit_Beobachtungen.Value = ""
         '
         'opt_LowToleranz_NoExport
@@ -1608,7 +1608,7 @@ Partial Class frmAssiExportShape
         Me.txtJahrSamson.Name = "txtJahrSamson"
         Me.txtJahrSamson.Size = New System.Drawing.Size(503, 21)
         Me.txtJahrSamson.TabIndex = 0
-        Me.txtJahrSamson.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Normal
+        Me.txtJahrSamson.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         Me.txtJahrSamson.Value = ""
         '
         'chkSamsonUseBeobachtungen

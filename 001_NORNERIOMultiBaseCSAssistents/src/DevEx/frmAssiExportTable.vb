@@ -9,7 +9,7 @@ Public Class frmAssiExportTable
 
     Private _App As clsApplication = Nothing
 
-    Private _Type As clsEnums.eInterfaceTableType = clsEnums.eInterfaceTableType.Corrections
+    Private _Type As clsEnums.eInterfaceTableType = clsEnums.eInterfaceTableType.KorrekturElemente
 
     Public Property Application As clsApplication
         Get
@@ -81,7 +81,7 @@ Public Class frmAssiExportTable
     ' Design mit den Programmdaten aktualisieren
     Private Sub RefreshDesign()
         Select Case Type
-            Case clsEnums.eInterfaceTableType.Corrections
+            Case clsEnums.eInterfaceTableType.KorrekturElemente
                 grp_Main.Text = "Absender und Beschreibung"
                 Page_Main.DescriptionText = "Die Korrekturliste wird in den Online-Speicher übertragen. Geben Sie an, von wem sie stammt und was sie enthält."
                 Page_Main.Text = "Angaben zum Export"

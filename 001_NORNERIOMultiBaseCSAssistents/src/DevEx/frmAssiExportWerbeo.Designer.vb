@@ -277,7 +277,7 @@ Partial Class frmAssiExportWerbeo
         Me.cboStoreLoginData.Name = "cboStoreLoginData"
         Me.cboStoreLoginData.SelectOnFocus = True
         Me.cboStoreLoginData.AllowedChars = ""
-        Me.cboStoreLoginData.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Auswahl
+        Me.cboStoreLoginData.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         Me.cboStoreLoginData.Size = New System.Drawing.Size(452, 20)
         Me.cboStoreLoginData.TabIndex = 2
         '
@@ -370,7 +370,7 @@ Partial Class frmAssiExportWerbeo
         Me.txtPortal.SelectOnFocus = True
         Me.txtPortal.Size = New System.Drawing.Size(452, 21)
         Me.txtPortal.TabIndex = 0
-        Me.txtPortal.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Auswahl
+        Me.txtPortal.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         '
         'txtSurvey
         '
@@ -383,7 +383,7 @@ Partial Class frmAssiExportWerbeo
         Me.txtSurvey.SelectOnFocus = True
         Me.txtSurvey.Size = New System.Drawing.Size(452, 21)
         Me.txtSurvey.TabIndex = 1
-        Me.txtSurvey.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Auswahl
+        Me.txtSurvey.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         '
         'cmdCreateSurvey
         '
@@ -405,7 +405,7 @@ Partial Class frmAssiExportWerbeo
         Me.cboUseNoRealObservers.Name = "cboUseNoRealObservers"
         Me.cboUseNoRealObservers.SelectOnFocus = True
         Me.cboUseNoRealObservers.AllowedChars = ""
-        Me.cboUseNoRealObservers.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Auswahl
+        Me.cboUseNoRealObservers.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         Me.cboUseNoRealObservers.Size = New System.Drawing.Size(616, 20)
         Me.cboUseNoRealObservers.TabIndex = 3
         '

@@ -204,7 +204,7 @@ Namespace DevEx
                 If optDataBase.Checked Then
                     Return clsEnums.eDataSourceMode.DataBase
                 Else
-                    Return clsEnums.eDataSourceMode.Filter
+                    Return clsEnums.eDataSourceMode.ActiveFilter
                 End If
             End Get
         End Property
@@ -916,7 +916,7 @@ Namespace DevEx
         End Sub
 
         Private Sub WizardControl_Help(sender As Object, e As EventArgs) Handles WizardControl.Help
-            _App?.System?.ShowHelp(clsEnums.eHelpContext.HelpkontextAssiExportWerbeo, "")
+            _App?.System?.ShowHelp(clsEnums.eHelpContext.Export_WerBeo, "")
         End Sub
 
         Private _ProgressSenke As clsProgressSinkDialog = Nothing

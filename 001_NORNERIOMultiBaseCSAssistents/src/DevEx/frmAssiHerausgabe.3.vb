@@ -225,7 +225,7 @@ Partial Public Class frmAssiHerausgabe
         End If
 
         ' Shape-Datei prüfen
-        Dim ShapeFile As Vektorsatz = clsFunctions.OpenShapeFile(ShapeFilePath)
+        Dim ShapeFile As Vektorsatz = NORNERIO.Standard.GIS.clsFunctions.OpenShapeFile(ShapeFilePath)
 
         If ShapeFile Is Nothing Then
             Cursor = Cursors.Default

@@ -937,7 +937,7 @@ Partial Class frmAssiHerausgabe
       Me.cboAddBuffer.Name = "cboAddBuffer"
       Me.cboAddBuffer.SelectOnFocus = True
       Me.cboAddBuffer.AllowedChars = ""
-      Me.cboAddBuffer.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Boolean
+      Me.cboAddBuffer.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
       Me.cboAddBuffer.Size = New System.Drawing.Size(714, 20)
       Me.cboAddBuffer.TabIndex = 0
       '
@@ -952,7 +952,7 @@ Partial Class frmAssiHerausgabe
       Me.cboBuffer.SelectOnFocus = True
       Me.cboBuffer.Size = New System.Drawing.Size(601, 21)
       Me.cboBuffer.TabIndex = 1
-      Me.cboBuffer.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Integer
+      Me.cboBuffer.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
       '
       'rootPuffer
       '
@@ -1438,7 +1438,7 @@ Partial Class frmAssiHerausgabe
       Me.cboFormatShapeFile.Name = "cboFormatShapeFile"
       Me.cboFormatShapeFile.SelectOnFocus = True
       Me.cboFormatShapeFile.AllowedChars = ""
-      Me.cboFormatShapeFile.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Boolean
+      Me.cboFormatShapeFile.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
       Me.cboFormatShapeFile.Size = New System.Drawing.Size(714, 20)
       Me.cboFormatShapeFile.TabIndex = 1
       '
@@ -1451,7 +1451,7 @@ Partial Class frmAssiHerausgabe
       Me.cboFormatMBCS.Name = "cboFormatMBCS"
       Me.cboFormatMBCS.SelectOnFocus = True
       Me.cboFormatMBCS.AllowedChars = ""
-      Me.cboFormatMBCS.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Boolean
+      Me.cboFormatMBCS.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
       Me.cboFormatMBCS.Size = New System.Drawing.Size(714, 20)
       Me.cboFormatMBCS.TabIndex = 2
       '

@@ -309,7 +309,7 @@ Partial Class frmAssiImportArtenfinder
         cboArtentyp.SelectOnFocus = True
         cboArtentyp.Size = New Size(396, 21)
         cboArtentyp.TabIndex = 3
-        cboArtentyp.Type = Standard.Controls.DevEx.Eingabe.eType.ListeSchlüssel
+        cboArtentyp.Type = Standard.Controls.DevEx.Eingabe.eType.DropDownList
         ' 
         ' rootImportDatum
         ' 

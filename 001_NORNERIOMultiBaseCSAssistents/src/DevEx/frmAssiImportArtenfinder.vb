@@ -277,7 +277,7 @@ Public Class frmAssiImportArtenfinder
 
     Private Sub WizardControl_Help(sender As Object, e As EventArgs) Handles WizardControl.Help
         If _App Is Nothing Then Exit Sub
-        _App.System.ShowHelp(clsEnums.eHelpContext.ImportFromArtenfinder, "")
+        _App.System.ShowHelp(clsEnums.eHelpContext.Importfunktionen, "")
     End Sub
 
 End Class

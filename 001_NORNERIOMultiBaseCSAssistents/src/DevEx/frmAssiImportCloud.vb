@@ -86,7 +86,7 @@ Public Class frmAssiImportCloud
 
     Private Sub WizardControl_Help(ByVal sender As Object, ByVal e As EventArgs) Handles WizardControl.Help
         If _App Is Nothing Then Return
-        _App.System.ShowHelp(clsEnums.eHelpContext.Assistent_ImportCloud, "")
+        _App.System.ShowHelp(clsEnums.eHelpContext.MultiBaseCS_Cloud_Beobachtungen_synchronisieren, "")
     End Sub
 
     Private Sub WizardControl_Finish(ByVal sender As Object, ByVal e As EventArgs) Handles WizardControl.Finish

@@ -203,7 +203,7 @@ Partial Class frmAssiImportDarwinCore
         Me.txt_FieldName_Art.Name = "txt_FieldName_Art"
         Me.txt_FieldName_Art.Size = New System.Drawing.Size(503, 21)
         Me.txt_FieldName_Art.TabIndex = 0
-        Me.txt_FieldName_Art.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Combobox
+        Me.txt_FieldName_Art.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         Me.txt_FieldName_Art.Value = ""
         '
         'rootMappingFields
@@ -270,7 +270,7 @@ Partial Class frmAssiImportDarwinCore
         Me.cboValueMapping.Name = "cboValueMapping"
         Me.cboValueMapping.Size = New System.Drawing.Size(503, 21)
         Me.cboValueMapping.TabIndex = 0
-        Me.cboValueMapping.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Listbox
+        Me.cboValueMapping.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
         Me.cboValueMapping.Value = ""
         '
         'DataGrid_ValueMapping

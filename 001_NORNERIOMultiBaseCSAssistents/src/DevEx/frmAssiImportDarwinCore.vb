@@ -347,7 +347,7 @@ Public Class frmAssiImportDarwinCore
     Private Sub WizardControl_Help(sender As Object, e As EventArgs) Handles WizardControl.Help
 
         If _App Is Nothing Then Exit Sub
-        _App.System.ShowHelp(clsEnums.eHelpContext.ImportAccess, "")
+        _App.System.ShowHelp(clsEnums.eHelpContext.Import_Access, "")
 
     End Sub
 

@@ -75,9 +75,9 @@ Namespace DevEx
                 ' All three modes open the same help topic. A mode not listed here shows no help
                 ' at all.
                 Select Case ImportMode
-                    Case eImportMode.DataTable : Application.System.ShowHelp(clsEnums.eHelpContext.csh_Assi_Import_DataTable, "")
-                    Case eImportMode.Features : Application.System.ShowHelp(clsEnums.eHelpContext.csh_Assi_Import_DataTable, "")
-                    Case eImportMode.None : Application.System.ShowHelp(clsEnums.eHelpContext.csh_Assi_Import_DataTable, "")
+                    Case eImportMode.DataTable : Application.System.ShowHelp(clsEnums.eHelpContext.Import_Universal, "")
+                    Case eImportMode.Features : Application.System.ShowHelp(clsEnums.eHelpContext.Import_Universal, "")
+                    Case eImportMode.None : Application.System.ShowHelp(clsEnums.eHelpContext.Import_Universal, "")
                 End Select
             End If
         End Sub

@@ -293,7 +293,7 @@ Partial Class frmAssiImportFischartenkataster
         Me.txtToleranz.SelectOnFocus = True
         Me.txtToleranz.Size = New System.Drawing.Size(336, 21)
         Me.txtToleranz.TabIndex = 0
-        Me.txtToleranz.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Numeric
+        Me.txtToleranz.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'txtJahr
         '
@@ -306,7 +306,7 @@ Partial Class frmAssiImportFischartenkataster
         Me.txtJahr.SelectOnFocus = True
         Me.txtJahr.Size = New System.Drawing.Size(336, 21)
         Me.txtJahr.TabIndex = 1
-        Me.txtJahr.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.List
+        Me.txtJahr.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
         '
         'txtUpdateProbestellenzuordnung
         '
@@ -319,7 +319,7 @@ Partial Class frmAssiImportFischartenkataster
         Me.txtUpdateProbestellenzuordnung.SelectOnFocus = True
         Me.txtUpdateProbestellenzuordnung.Size = New System.Drawing.Size(336, 21)
         Me.txtUpdateProbestellenzuordnung.TabIndex = 2
-        Me.txtUpdateProbestellenzuordnung.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.List
+        Me.txtUpdateProbestellenzuordnung.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
         '
         'rootOptionen
         '

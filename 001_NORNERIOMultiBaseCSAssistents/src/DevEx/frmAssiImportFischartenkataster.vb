@@ -66,7 +66,7 @@ Public Class frmAssiImportFischartenkataster
 
         With txtToleranz
             .Clear()
-            .Type = Eingabe.eType.Numeric
+            .Type = Eingabe.eType.Textbox
             .AllowedChars = "0123456789"
             .AddItem("100", "100")
             .AddItem("200", "200")
@@ -77,7 +77,7 @@ Public Class frmAssiImportFischartenkataster
 
         With txtJahr
             .Clear()
-            .Type = Eingabe.eType.List
+            .Type = Eingabe.eType.DropDownList
             .AddItem("0", "- keine Auswahl -")
             ' The list runs from 2000 to the current year inclusive. The "0" entry above it means
             ' no year filter, and Jahr then returns 0.
@@ -88,7 +88,7 @@ Public Class frmAssiImportFischartenkataster
 
         With txtUpdateProbestellenzuordnung
             .Clear()
-            .Type = Eingabe.eType.List
+            .Type = Eingabe.eType.DropDownList
             .AddItem("0", "Nein")
             .AddItem("1", "Ja")
         End With
@@ -108,7 +108,7 @@ Public Class frmAssiImportFischartenkataster
         Cancel = False
         ' The current path is passed in so the dialog opens at the previously chosen file.
         FileName = txtUDLFile.Value
-        DialogType = NORNERIO.Standard.Controls.DevEx.Eingabe.eDialogType.OpenFile
+        DialogType = NORNERIO.Standard.Controls.DevEx.Eingabe.eDialogType.OpenFileDialog
         FilterIndex = 1
         Title = "UDL-Datei auswählen"
         FileFilter = "UDL-Datei (*.udl)|*.udl"

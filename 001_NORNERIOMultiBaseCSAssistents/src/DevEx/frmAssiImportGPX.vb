@@ -35,7 +35,7 @@ Public Class frmAssiImportGPX
     ''' </summary>
     ReadOnly Property EPSG() As NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems
         Get
-            Return NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.PSWGS84
+            Return NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84
         End Get
     End Property
     ReadOnly Property FileName() As String
@@ -81,7 +81,7 @@ Public Class frmAssiImportGPX
     Private Sub txtGPXFile_FileDialog(ByRef Cancel As Boolean, ByRef DialogType As NORNERIO.Standard.Controls.DevEx.Eingabe.eDialogType, ByRef Title As String, ByRef FileFilter As String, ByRef FilterIndex As Integer, ByRef FileName As String, ByRef OverwritePromt As Boolean) Handles txtGPXFile.FileDialog
         Cancel = False
         FileName = txtGPXFile.Value
-        DialogType = NORNERIO.Standard.Controls.DevEx.Eingabe.eDialogType.Open
+        DialogType = NORNERIO.Standard.Controls.DevEx.Eingabe.eDialogType.OpenFileDialog
         FilterIndex = 1
         Select Case _Modus
             Case eModus.GPX

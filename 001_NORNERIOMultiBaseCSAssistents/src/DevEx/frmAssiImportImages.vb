@@ -179,7 +179,7 @@ Public Class frmAssiImportImages
 
     Private Sub WizardControl_Help(ByVal sender As Object, ByVal e As EventArgs) Handles WizardControl.Help
 
-        _App.System.ShowHelp(clsEnums.eHelpContext.AssiImportImage, "")
+        _App.System.ShowHelp(clsEnums.eHelpContext.Import_Bilder, "")
 
     End Sub
 
@@ -201,7 +201,7 @@ Public Class frmAssiImportImages
         RefreshList()
 
         With txtKategorie
-            .SetDataSource(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Kategorie, True, 0, clsEnums.eAddInType.Keine, "", ""), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Kategorie))
+            .SetDataSource(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Kategorie, True, 0, clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Kategorie))
             ' Starting at Unbekannt means BeforeFinish blocks Finish until the user picks a real
             ' category.
             .Value = CStr(clsEnums.eKategorie.Unbekannt)

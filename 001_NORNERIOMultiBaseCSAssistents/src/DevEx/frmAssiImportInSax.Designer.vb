@@ -149,7 +149,7 @@ Partial Class frmAssiImportInSax
         txtClient.SelectOnFocus = True
         txtClient.Size = New Size(396, 21)
         txtClient.TabIndex = 0
-        txtClient.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Liste
+        txtClient.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
         ' 
         ' rootPortalauswahl
         ' 

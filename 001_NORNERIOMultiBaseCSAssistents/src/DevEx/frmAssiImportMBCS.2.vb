@@ -354,7 +354,7 @@ Namespace DevEx
                         Case eMBCEImportModus.Online
                             If Filter.Length > 0 Then Filter.Append(" AND ")
 
-                            Filter.Append("(tblDaten.GUID_Herkunft=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(Filter_GUID_Herkunft, eDBMS.SQLServer, ",", True) & ")")
+                            Filter.Append("(tblDaten.GUID_Herkunft=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(Filter_GUID_Herkunft, eDBMS.eSQLServer, ",", True) & ")")
 
                         Case eMBCEImportModus.Dataset
                             If Filter.Length > 0 Then Filter.Append(" AND ")

@@ -277,13 +277,13 @@ Partial Public Class frmAssiImportMBCS
         If _App Is Nothing Then Exit Sub
         Select Case _ImportModus
             Case eMBCEImportModus.DataBase
-                _App.System.ShowHelp(Multibasecs.BaseClasses.clsEnums.eHelpContext.Export, "")
+                _App.System.ShowHelp(Multibasecs.BaseClasses.clsEnums.eHelpContext.Exportfunktionen, "")
             Case eMBCEImportModus.Dataset
-                _App.System.ShowHelp(Multibasecs.BaseClasses.clsEnums.eHelpContext.Export, "")
+                _App.System.ShowHelp(Multibasecs.BaseClasses.clsEnums.eHelpContext.Exportfunktionen, "")
             Case eMBCEImportModus.Online
-                _App.System.ShowHelp(Multibasecs.BaseClasses.clsEnums.eHelpContext.Storage_Projects_Import, "")
+                _App.System.ShowHelp(Multibasecs.BaseClasses.clsEnums.eHelpContext.Import_MultiBaseCS_Datenbank, "")
             Case Else
-                _App.System.ShowHelp(Multibasecs.BaseClasses.clsEnums.eHelpContext.Export, "")
+                _App.System.ShowHelp(Multibasecs.BaseClasses.clsEnums.eHelpContext.Exportfunktionen, "")
         End Select
 
     End Sub

@@ -565,7 +565,7 @@ Partial Class frmAssiImportMBCS
         Me.cboFilter_ID_AddIn.Name = "cboFilter_ID_AddIn"
         Me.cboFilter_ID_AddIn.Size = New System.Drawing.Size(503, 21)
         Me.cboFilter_ID_AddIn.TabIndex = 0
-        Me.cboFilter_ID_AddIn.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.ComboBox
+        Me.cboFilter_ID_AddIn.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         Me.cboFilter_ID_AddIn.Value = ""
         '
         'cboFilter_GUID_Herkunft
@@ -578,7 +578,7 @@ Partial Class frmAssiImportMBCS
         Me.cboFilter_GUID_Herkunft.Name = "cboFilter_GUID_Herkunft"
         Me.cboFilter_GUID_Herkunft.Size = New System.Drawing.Size(503, 21)
         Me.cboFilter_GUID_Herkunft.TabIndex = 1
-        Me.cboFilter_GUID_Herkunft.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.ComboBox
+        Me.cboFilter_GUID_Herkunft.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         Me.cboFilter_GUID_Herkunft.Value = ""
         '
         'cboFilter_ID_Qualitaet
@@ -591,7 +591,7 @@ Partial Class frmAssiImportMBCS
         Me.cboFilter_ID_Qualitaet.Name = "cboFilter_ID_Qualitaet"
         Me.cboFilter_ID_Qualitaet.Size = New System.Drawing.Size(503, 21)
         Me.cboFilter_ID_Qualitaet.TabIndex = 2
-        Me.cboFilter_ID_Qualitaet.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.ComboBox
+        Me.cboFilter_ID_Qualitaet.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         Me.cboFilter_ID_Qualitaet.Value = ""
         '
         'txtFilter_SQL
@@ -1605,7 +1605,7 @@ Partial Class frmAssiImportMBCS
         Me.cboFFHZeitraumVon.Name = "cboFFHZeitraumVon"
         Me.cboFFHZeitraumVon.Size = New System.Drawing.Size(130, 21)
         Me.cboFFHZeitraumVon.TabIndex = 2
-        Me.cboFFHZeitraumVon.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.ComboBox
+        Me.cboFFHZeitraumVon.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         Me.cboFFHZeitraumVon.Value = ""
         '
         'cboFFHZeitraumBis
@@ -1618,7 +1618,7 @@ Partial Class frmAssiImportMBCS
         Me.cboFFHZeitraumBis.Name = "cboFFHZeitraumBis"
         Me.cboFFHZeitraumBis.Size = New System.Drawing.Size(157, 21)
         Me.cboFFHZeitraumBis.TabIndex = 3
-        Me.cboFFHZeitraumBis.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.ComboBox
+        Me.cboFFHZeitraumBis.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         Me.cboFFHZeitraumBis.Value = ""
         '
         'chkFFHArten

@@ -299,7 +299,7 @@ Partial Class frmAssiImportNaturgucker
         Me.txtDatumStart.SelectOnFocus = True
         Me.txtDatumStart.Size = New System.Drawing.Size(396, 21)
         Me.txtDatumStart.TabIndex = 0
-        Me.txtDatumStart.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.eDate
+        Me.txtDatumStart.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Datum
         '
         'txtDatumEnde
         '
@@ -312,7 +312,7 @@ Partial Class frmAssiImportNaturgucker
         Me.txtDatumEnde.SelectOnFocus = True
         Me.txtDatumEnde.Size = New System.Drawing.Size(396, 21)
         Me.txtDatumEnde.TabIndex = 1
-        Me.txtDatumEnde.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.eDate
+        Me.txtDatumEnde.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Datum
         '
         'rootImportDatum
         '

@@ -288,7 +288,7 @@ Public Class frmAssiImportNaturgucker
 
   Private Sub WizardControl_Help(ByVal sender As Object, ByVal e As EventArgs) Handles WizardControl.Help
     If _App Is Nothing Then Return
-    _App.System.ShowHelp(BaseClasses.clsEnums.eHelpContext.eAsstImporteNaturgucker, "")
+    _App.System.ShowHelp(BaseClasses.clsEnums.eHelpContext.Import_Naturgucker, "")
   End Sub
 
 #End Region

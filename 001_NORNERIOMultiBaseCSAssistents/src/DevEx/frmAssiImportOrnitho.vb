@@ -771,7 +771,7 @@ Public Class frmAssiImportOrnitho
     Private Sub txtFileName_FileDialog(ByRef Cancel As Boolean, ByRef DialogType As Eingabe.eDialogType, ByRef Title As String, ByRef FileFilter As String, ByRef FilterIndex As Integer, ByRef FileName As String, ByRef OverwritePromt As Boolean) Handles txtFileName.FileDialog
         Cancel = False
 
-        DialogType = Eingabe.eDialogType.OpenFile
+        DialogType = Eingabe.eDialogType.OpenFileDialog
         Title = "XML-Datei aus dem Portal ornitho.de auswählen"
         FileFilter = "Extensible Markup Language-Dateien|*.xml;*.json"
         FilterIndex = 1

@@ -205,7 +205,7 @@ Partial Class frmAssiImportShape
         cboDataTable.Name = "cboDataTable"
         cboDataTable.Size = New Size(550, 20)
         cboDataTable.TabIndex = 1
-        cboDataTable.Type = Standard.Controls.DevEx.Eingabe.eType.TextBox_mit_Auswahl
+        cboDataTable.Type = Standard.Controls.DevEx.Eingabe.eType.DropDown
         ' 
         ' rootShapeFile
         ' 
@@ -343,7 +343,7 @@ Partial Class frmAssiImportShape
         cboShapeField_Bezeichnung.Name = "cboShapeField_Bezeichnung"
         cboShapeField_Bezeichnung.Size = New Size(514, 20)
         cboShapeField_Bezeichnung.TabIndex = 0
-        cboShapeField_Bezeichnung.Type = Standard.Controls.DevEx.Eingabe.eType.TextBox_mit_Auswahl
+        cboShapeField_Bezeichnung.Type = Standard.Controls.DevEx.Eingabe.eType.DropDown
         ' 
         ' cboShapeField_Bemerkung
         ' 
@@ -355,7 +355,7 @@ Partial Class frmAssiImportShape
         cboShapeField_Bemerkung.Name = "cboShapeField_Bemerkung"
         cboShapeField_Bemerkung.Size = New Size(514, 20)
         cboShapeField_Bemerkung.TabIndex = 1
-        cboShapeField_Bemerkung.Type = Standard.Controls.DevEx.Eingabe.eType.TextBox_mit_Auswahl
+        cboShapeField_Bemerkung.Type = Standard.Controls.DevEx.Eingabe.eType.DropDown
         ' 
         ' cboShapeField_Nummer
         ' 
@@ -367,7 +367,7 @@ Partial Class frmAssiImportShape
         cboShapeField_Nummer.Name = "cboShapeField_Nummer"
         cboShapeField_Nummer.Size = New Size(514, 20)
         cboShapeField_Nummer.TabIndex = 2
-        cboShapeField_Nummer.Type = Standard.Controls.DevEx.Eingabe.eType.TextBox_mit_Auswahl
+        cboShapeField_Nummer.Type = Standard.Controls.DevEx.Eingabe.eType.DropDown
         ' 
         ' cboShapeField_Synonyme
         ' 
@@ -379,7 +379,7 @@ Partial Class frmAssiImportShape
         cboShapeField_Synonyme.Name = "cboShapeField_Synonyme"
         cboShapeField_Synonyme.Size = New Size(514, 20)
         cboShapeField_Synonyme.TabIndex = 3
-        cboShapeField_Synonyme.Type = Standard.Controls.DevEx.Eingabe.eType.TextBox_mit_Auswahl
+        cboShapeField_Synonyme.Type = Standard.Controls.DevEx.Eingabe.eType.DropDown
         ' 
         ' cboShapeField_GUID_Ort
         ' 
@@ -391,7 +391,7 @@ Partial Class frmAssiImportShape
         cboShapeField_GUID_Ort.Name = "cboShapeField_GUID_Ort"
         cboShapeField_GUID_Ort.Size = New Size(514, 20)
         cboShapeField_GUID_Ort.TabIndex = 4
-        cboShapeField_GUID_Ort.Type = Standard.Controls.DevEx.Eingabe.eType.TextBox_mit_Auswahl
+        cboShapeField_GUID_Ort.Type = Standard.Controls.DevEx.Eingabe.eType.DropDown
         ' 
         ' cboShapeField_IDOrtFFHBFN
         ' 
@@ -403,7 +403,7 @@ Partial Class frmAssiImportShape
         cboShapeField_IDOrtFFHBFN.Name = "cboShapeField_IDOrtFFHBFN"
         cboShapeField_IDOrtFFHBFN.Size = New Size(514, 20)
         cboShapeField_IDOrtFFHBFN.TabIndex = 5
-        cboShapeField_IDOrtFFHBFN.Type = Standard.Controls.DevEx.Eingabe.eType.TextBox_mit_Auswahl
+        cboShapeField_IDOrtFFHBFN.Type = Standard.Controls.DevEx.Eingabe.eType.DropDown
         ' 
         ' rootElementauswahl
         ' 
@@ -539,7 +539,7 @@ Partial Class frmAssiImportShape
         cboOrtstyp.Name = "cboOrtstyp"
         cboOrtstyp.Size = New Size(520, 20)
         cboOrtstyp.TabIndex = 3
-        cboOrtstyp.Type = Standard.Controls.DevEx.Eingabe.eType.ComboBox_mit_Sub_String_Teil
+        cboOrtstyp.Type = Standard.Controls.DevEx.Eingabe.eType.DropDown
         ' 
         ' rootProperties
         ' 
@@ -629,7 +629,7 @@ Partial Class frmAssiImportShape
         txtModultyp.Name = "txtModultyp"
         txtModultyp.Size = New Size(436, 20)
         txtModultyp.TabIndex = 0
-        txtModultyp.Type = Standard.Controls.DevEx.Eingabe.eType.TextBox_mit_Auswahl
+        txtModultyp.Type = Standard.Controls.DevEx.Eingabe.eType.DropDown
         ' 
         ' txtArt
         ' 
@@ -641,7 +641,7 @@ Partial Class frmAssiImportShape
         txtArt.Name = "txtArt"
         txtArt.Size = New Size(436, 20)
         txtArt.TabIndex = 1
-        txtArt.Type = Standard.Controls.DevEx.Eingabe.eType.TextBox_mit_Auswahl
+        txtArt.Type = Standard.Controls.DevEx.Eingabe.eType.DropDown
         ' 
         ' txtJahrVon
         ' 
@@ -653,7 +653,7 @@ Partial Class frmAssiImportShape
         txtJahrVon.Name = "txtJahrVon"
         txtJahrVon.Size = New Size(214, 20)
         txtJahrVon.TabIndex = 2
-        txtJahrVon.Type = Standard.Controls.DevEx.Eingabe.eType.TextBox_mit_Auswahl
+        txtJahrVon.Type = Standard.Controls.DevEx.Eingabe.eType.DropDown
         ' 
         ' txtJahrBis
         ' 
@@ -665,7 +665,7 @@ Partial Class frmAssiImportShape
         txtJahrBis.Name = "txtJahrBis"
         txtJahrBis.Size = New Size(214, 20)
         txtJahrBis.TabIndex = 3
-        txtJahrBis.Type = Standard.Controls.DevEx.Eingabe.eType.TextBox_mit_Auswahl
+        txtJahrBis.Type = Standard.Controls.DevEx.Eingabe.eType.DropDown
         ' 
         ' rootTransponiert
         ' 

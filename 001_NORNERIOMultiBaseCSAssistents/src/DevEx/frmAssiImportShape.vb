@@ -449,7 +449,7 @@ Public Class frmAssiImportShape
                         Return False
                     End If
 
-                    Dim MyShapeFile As Vektorsatz = clsFunctions.OpenShapeFile(tmpShapeFile)
+                    Dim MyShapeFile As Vektorsatz = NORNERIO.Standard.GIS.clsFunctions.OpenShapeFile(tmpShapeFile)
                     If MyShapeFile Is Nothing Then
                         clsTaskDialog.ZeigeMeldung(CObj(Nothing), "Shape-Datei nicht geöffnet", "Die angegebene Shape-Datei kann nicht geöffnet werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                         Return False
@@ -553,7 +553,7 @@ Public Class frmAssiImportShape
       FileFilter As String, ByRef FilterIndex As Integer, ByRef FileName As String, ByRef OverwritePromt As Boolean) Handles txtShapeFile.FileDialog
 
         Cancel = False
-        DialogType = Standard.Controls.DevEx.Eingabe.eDialogType.Oeffnen
+        DialogType = Standard.Controls.DevEx.Eingabe.eDialogType.OpenFileDialog
         ' The filter offers only the extension of the current mode.
         If _ImportAssi = eImportAssiType.Geopackage_Orte Then
             Title = "Geo-Package auswählen ..."

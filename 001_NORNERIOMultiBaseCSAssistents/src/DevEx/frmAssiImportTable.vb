@@ -11,7 +11,7 @@ Public Class frmAssiImportTable
     Private _App As clsApplication = Nothing
     Private _Storage As clsTableStorage = Nothing
 
-    Private _Type As eInterfaceTableType = eInterfaceTableType.CorrectionList
+    Private _Type As eInterfaceTableType = eInterfaceTableType.KorrekturElemente
 #End Region
 
 #Region "PublicProperties"
@@ -142,7 +142,7 @@ Public Class frmAssiImportTable
 
         ' Only CorrectionList sets texts; any other type keeps the texts set before.
         Select Case Type
-            Case eInterfaceTableType.CorrectionList
+            Case eInterfaceTableType.KorrekturElemente
 
                 Page_Zugriffscode.DescriptionText = "Geben Sie den Zugangscode für den Import an."
                 Page_Properties.DescriptionText = "Prüfen Sie die Importeigenschaften."
@@ -202,8 +202,8 @@ Public Class frmAssiImportTable
             .SpalteBreite(.SpaltenNamenAlle(0)) = 200
             .SpalteBreite(.SpaltenNamenAlle(1)) = 323
 
-            .BildlaufWaagerecht = Standard.Controls.DevEx.GridEx.eBildlauf.Automatischaktivieren
-            .BildlaufSenkrecht = Standard.Controls.DevEx.GridEx.eBildlauf.immeraktivieren
+            .BildlaufWaagerecht = Standard.Controls.DevEx.GridEx.eBildlauf.BeiBedarf
+            .BildlaufSenkrecht = Standard.Controls.DevEx.GridEx.eBildlauf.Immer
 
         End With
 

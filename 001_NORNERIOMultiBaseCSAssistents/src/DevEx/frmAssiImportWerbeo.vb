@@ -393,7 +393,7 @@ Namespace DevEx
 
         Private Sub WizardControl_Help(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WizardControl.Help
             If (_App Is Nothing) Then Return
-            _App.System.ShowHelp(clsEnums.eHelpContext.assiImportWerBeo, "")
+            _App.System.ShowHelp(clsEnums.eHelpContext.Import_WerBeo, "")
         End Sub
 
         ''' <summary>

@@ -176,7 +176,7 @@ Partial Class frmAssiImportWinArt
         Me.txtKategorie.SelectOnFocus = True
         Me.txtKategorie.Size = New System.Drawing.Size(396, 21)
         Me.txtKategorie.TabIndex = 1
-        Me.txtKategorie.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Auswahl
+        Me.txtKategorie.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         '
         'txtMapping
         '
@@ -189,7 +189,7 @@ Partial Class frmAssiImportWinArt
         Me.txtMapping.SelectOnFocus = True
         Me.txtMapping.Size = New System.Drawing.Size(396, 21)
         Me.txtMapping.TabIndex = 2
-        Me.txtMapping.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Auswahl
+        Me.txtMapping.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         '
         'rootProperties
         '

@@ -682,7 +682,7 @@ Partial Public Class frmAssiImportWinArt
   ''' <param name="sender">sendendes Objekt</param>
   ''' <param name="e">Parameter</param>
   Private Sub WizardControl_Help(ByVal sender As Object, ByVal e As EventArgs) Handles WizardControl.Help
-    Call _App.System.ShowHelp(clsEnums.eHelpContext.Import_WinArt_Datei, "")
+    Call _App.System.ShowHelp(clsEnums.eHelpContext.Import_WinArt, "")
   End Sub
 
 

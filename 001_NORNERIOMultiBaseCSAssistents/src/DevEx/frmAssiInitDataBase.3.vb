@@ -305,13 +305,13 @@ Partial Public Class frmAssiInitDataBase
 
         Dim Sql As String
         Select Case _App.NetObjects.Access.DBMS(oCnn)
-            Case eDBMS.SQLServer
+            Case eDBMS.eSQLServer
                 ' If @@SERVERNAME is NULL, the whole concatenation is NULL, and NZ turns that into
                 ' an empty identity.
                 Sql = "SELECT CAST(@@SERVERNAME AS NVARCHAR(256)) + N'|' + DB_NAME()"
-            Case eDBMS.Oracle
+            Case eDBMS.eOracle
                 Sql = "SELECT SYS_CONTEXT('USERENV','DB_NAME') || '|' || SYS_CONTEXT('USERENV','CURRENT_SCHEMA') FROM DUAL"
-            Case eDBMS.PostgreSQL
+            Case eDBMS.ePostGreSQL
                 ' inet_server_addr() is NULL on a Unix-socket connection, so 'lokal' keeps the
                 ' identity non-NULL.
                 Sql = "SELECT COALESCE(CAST(inet_server_addr() AS TEXT), 'lokal') || ':' || CAST(inet_server_port() AS TEXT) || '|' || current_database() || '|' || current_schema()"
@@ -381,7 +381,7 @@ Partial Public Class frmAssiInitDataBase
             ' without them show the placeholder text instead.
             If _App.NetObjects.Access.ExistTable(oCnn, "tblParameter", Nothing, False) Then
                 If _App.NetObjects.Access.ExistField(oCnn, "tblParameter", "Wert", Nothing) Then
-                    sPfad = CStr(clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(oCnn, "Wert", "tblParameter", "ID_Parameter=" & eParameter.PfadBilder, 30, Nothing, True), ""))
+                    sPfad = CStr(clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(oCnn, "Wert", "tblParameter", "ID_Parameter=" & eParameter.PicturePath, 30, Nothing, True), ""))
                 End If
             End If
 
@@ -399,8 +399,8 @@ Partial Public Class frmAssiInitDataBase
         GridGrouping.SpalteBreiteFest(GridGrouping.SpaltenNamenAlle(0)) = 200
         GridGrouping.SpalteFuellgewicht(GridGrouping.SpaltenNamenAlle(1)) = 100
 
-        GridGrouping.BildlaufWaagerecht = GridEx.eBildlauf.Automatisch
-        GridGrouping.BildlaufSenkrecht = GridEx.eBildlauf.Erlaubt
+        GridGrouping.BildlaufWaagerecht = GridEx.eBildlauf.BeiBedarf
+        GridGrouping.BildlaufSenkrecht = GridEx.eBildlauf.BeiBedarf
     End Sub
 
 #End Region

@@ -324,7 +324,7 @@ Namespace DevEx
         .Position = 0
       End With 'Progress
 
-      Dim bOracle As Boolean = (_App.NetObjects.Access.DBMS(oCnn) = eDBMS.Oracle)
+      Dim bOracle As Boolean = (_App.NetObjects.Access.DBMS(oCnn) = eDBMS.eOracle)
       ' Also called once before the loop, separately from the call after all inserts.
       If (bOracle = True) Then _App.NetObjects.Functions.OracleUpdateCLOB_DoWork(oCnn, _App.Database.CommandTimeOut)
 

@@ -72,7 +72,7 @@ Partial Public Class frmAssiInitDataBase
         End If
 
         Dim ezDBMS As eDBMS = _App.NetObjects.Access.DBMS(oCnn)
-        Dim bIsOracle As Boolean = ezDBMS = eDBMS.Oracle
+        Dim bIsOracle As Boolean = ezDBMS = eDBMS.eOracle
 
         Dim sCommand As New StringBuilder
 
@@ -137,7 +137,7 @@ Partial Public Class frmAssiInitDataBase
         End If
 
         Select Case DBMS
-            Case eDBMS.SQLServer, eDBMS.Oracle
+            Case eDBMS.eSQLServer, eDBMS.eOracle
                 AbfrageText = "N'" & s.Replace("'", "''") & "'"
             Case Else
                 AbfrageText = "'" & s.Replace("'", "''") & "'"
@@ -204,7 +204,7 @@ Partial Public Class frmAssiInitDataBase
         Command.Append(") VALUES (")
         Command.Append(FormatGUID(AdminUserGUID, oCnn, ",", True) & ",1,'Datenbankadministrator','Admin',")
         Command.Append("'','','',")
-        Command.Append("''," & FormatValue(MD5StringHash("admin", True), True, True, "", eDBMS.Unknown, False, False, False) & ",")
+        Command.Append("''," & FormatValue(MD5StringHash("admin", True), True, True, "", eDBMS.eUnbekannt, False, False, False) & ",")
         Command.Append("'',0,")
         Command.Append(FormatDate(Now(), oCnn, False) & "," & FormatDate(Now(), oCnn, False) & "," & FormatDate(Now(), oCnn, False))
         Command.Append(")")
@@ -215,19 +215,19 @@ Partial Public Class frmAssiInitDataBase
         ' Each right is stored as the bytes of a text value, usually "1" or "0", taken from the
         ' admin group's rights data.
         _App.NetObjects.Access.UpdateTableBinaryItem(oCnn, "tblUser", "UserGroup", _
-                                                     TextStringToByteArray(CStr(eUserGroup.eUGAdmin)), "GUID_User=" & FormatGUID(AdminUserGUID, oCnn, ",", True), _
+                                                     TextStringToByteArray(CStr(eUserGroup.DatenbankAdmin_4)), "GUID_User=" & FormatGUID(AdminUserGUID, oCnn, ",", True), _
                                                      0, oCnn, "", True)
 
         _App.NetObjects.Access.UpdateTableBinaryItem(oCnn, "tblUser", "Import", _
-                                                     TextStringToByteArray(IIf(_App.User.GetUserGroupRightsData(eUserGroup.eUGAdmin, eUserGroupDefaultData.eUGDD_Import, True), "1", "0")), _
+                                                     TextStringToByteArray(IIf(_App.User.GetUserGroupRightsData(eUserGroup.DatenbankAdmin_4, eUserGroupDefaultData.Import, True), "1", "0")), _
                                                      "GUID_User=" & FormatGUID(AdminUserGUID, oCnn, ",", True), 0, oCnn, "", True)
 
         _App.NetObjects.Access.UpdateTableBinaryItem(oCnn, "tblUser", "Export", _
-                                                     TextStringToByteArray(IIf(_App.User.GetUserGroupRightsData(eUserGroup.eUGAdmin, eUserGroupDefaultData.eUGDD_Export, True), "1", "0")), _
+                                                     TextStringToByteArray(IIf(_App.User.GetUserGroupRightsData(eUserGroup.DatenbankAdmin_4, eUserGroupDefaultData.Export, True), "1", "0")), _
                                                      "GUID_User=" & FormatGUID(AdminUserGUID, oCnn, ",", True), 0, oCnn, "", True)
 
         _App.NetObjects.Access.UpdateTableBinaryItem(oCnn, "tblUser", "FFHMonitoring", _
-                                                     TextStringToByteArray(IIf(_App.User.GetUserGroupRightsData(eUserGroup.eUGAdmin, eUserGroupDefaultData.eUGDD_FFMonitoring, True), "1", "0")), _
+                                                     TextStringToByteArray(IIf(_App.User.GetUserGroupRightsData(eUserGroup.DatenbankAdmin_4, eUserGroupDefaultData.FFHMonitoring, True), "1", "0")), _
                                                      "GUID_User=" & FormatGUID(AdminUserGUID, oCnn, ",", True), _
                                                      0, oCnn, "", True)
 
@@ -237,18 +237,18 @@ Partial Public Class frmAssiInitDataBase
                                                      TextStringToByteArray("0"), "GUID_User=" & FormatGUID(AdminUserGUID, oCnn, ",", True), _
                                                      0, oCnn, "", True)
         _App.NetObjects.Access.UpdateTableBinaryItem(oCnn, "tblUser", "NoIntern", _
-                                                     TextStringToByteArray(IIf(_App.User.GetUserGroupRightsData(eUserGroup.eUGAdmin, eUserGroupDefaultData.eUGDD_NoIntern, True), "1", "0")), _
+                                                     TextStringToByteArray(IIf(_App.User.GetUserGroupRightsData(eUserGroup.DatenbankAdmin_4, eUserGroupDefaultData.NoIntern, True), "1", "0")), _
                                                      "GUID_User=" & FormatGUID(AdminUserGUID, oCnn, ",", True), _
                                                      0, oCnn, "", True)
         _App.NetObjects.Access.UpdateTableBinaryItem(oCnn, "tblUser", "NoFalse", _
                                                      TextStringToByteArray("0"), "GUID_User=" & FormatGUID(AdminUserGUID, oCnn, ",", True), _
                                                      0, oCnn, "", True)
         _App.NetObjects.Access.UpdateTableBinaryItem(oCnn, "tblUser", "OnlyProtect", _
-                                                     TextStringToByteArray(IIf(_App.User.GetUserGroupRightsData(eUserGroup.eUGAdmin, eUserGroupDefaultData.eUGDD_OnlyProtect, True), "1", "0")), _
+                                                     TextStringToByteArray(IIf(_App.User.GetUserGroupRightsData(eUserGroup.DatenbankAdmin_4, eUserGroupDefaultData.OnlyProtected, True), "1", "0")), _
                                                      "GUID_User=" & FormatGUID(AdminUserGUID, oCnn, ",", True), _
                                                      0, oCnn, "", True)
         _App.NetObjects.Access.UpdateTableBinaryItem(oCnn, "tblUser", "ChangePassword", _
-                                                     TextStringToByteArray(IIf(_App.User.GetUserGroupRightsData(eUserGroup.eUGAdmin, eUserGroupDefaultData.eUGDD_ChangePassword, True), "1", "0")), _
+                                                     TextStringToByteArray(IIf(_App.User.GetUserGroupRightsData(eUserGroup.DatenbankAdmin_4, eUserGroupDefaultData.ChangePWD, True), "1", "0")), _
                                                      "GUID_User=" & FormatGUID(AdminUserGUID, oCnn, ",", True), _
                                                      0, oCnn, "", True)
         _App.NetObjects.Access.UpdateTableBinaryItem(oCnn, "tblUser", "CloudUser", _
@@ -269,7 +269,7 @@ Partial Public Class frmAssiInitDataBase
 
         ' This stores the group's raw default data instead of a "1"/"0" flag.
         _App.NetObjects.Access.UpdateTableBinaryItem(oCnn, "tblUser", "UseHerkuenfte",
-                                                     TextStringToByteArray(_App.User.GetUserGroupDefaultRightsData(eUserGroup.eUGAdmin, eUserGroupDefaultData.eUGDD_UseHerkunftsbereich)),
+                                                     TextStringToByteArray(_App.User.GetUserGroupDefaultRightsData(eUserGroup.DatenbankAdmin_4, eUserGroupDefaultData.UseHerkuenfte)),
                                                      "GUID_User=" & FormatGUID(AdminUserGUID, oCnn, ",", True), _
                                                      0, oCnn, "", True)
 
@@ -280,11 +280,11 @@ Partial Public Class frmAssiInitDataBase
                                                      0, oCnn, "", True)
 
         _App.NetObjects.Access.UpdateTableBinaryItem(oCnn, "tblUser", "DisableHerausgabe",
-                                                     TextStringToByteArray(IIf(_App.User.GetUserGroupRightsData(eUserGroup.eUGAdmin, eUserGroupDefaultData.eUGDD_DisableHerausgabe, True), "1", "0")),
+                                                     TextStringToByteArray(IIf(_App.User.GetUserGroupRightsData(eUserGroup.DatenbankAdmin_4, eUserGroupDefaultData.DisableHerausgabe, True), "1", "0")),
                                                      "GUID_User=" & FormatGUID(AdminUserGUID, oCnn, ",", True), _
                                                      0, oCnn, "", True)
         _App.NetObjects.Access.UpdateTableBinaryItem(oCnn, "tblUser", "EditKorrekturItems",
-                                                     TextStringToByteArray(IIf(_App.User.GetUserGroupRightsData(eUserGroup.eUGAdmin, eUserGroupDefaultData.eUGDD_EditKorrekturItems, True), "1", "0")),
+                                                     TextStringToByteArray(IIf(_App.User.GetUserGroupRightsData(eUserGroup.DatenbankAdmin_4, eUserGroupDefaultData.EditKorrekturItems, True), "1", "0")),
                                                      "GUID_User=" & FormatGUID(AdminUserGUID, oCnn, ",", True), _
                                                      0, oCnn, "", True)
 
@@ -296,7 +296,7 @@ Partial Public Class frmAssiInitDataBase
 
         ' Like UseHerkuenfte, this stores the raw default data.
         _App.NetObjects.Access.UpdateTableBinaryItem(oCnn, "tblUser", "ExportMBCS",
-                                                     TextStringToByteArray(_App.User.GetUserGroupDefaultRightsData(eUserGroup.eUGAdmin, eUserGroupDefaultData.eUGDD_ExportMBCS)),
+                                                     TextStringToByteArray(_App.User.GetUserGroupDefaultRightsData(eUserGroup.DatenbankAdmin_4, eUserGroupDefaultData.ExportMBCS)),
                                                      "GUID_User=" & FormatGUID(AdminUserGUID, oCnn, ",", True), _
                                                      0, oCnn, "", True)
     End Sub

@@ -111,7 +111,7 @@ Partial Public Class frmAssiInitDataBase
 			_App.NetObjects.Access.UpdateTableBinaryItem(oCnn, "tblUser", "ChangePassword", clsGlobalFunctions.TextStringToByteArray(IIf(User.ChangePWD, "1", "0")), "GUID_User=" & clsGlobalFunctions.FormatGUID(GUID_User, oCnn, ",", True), 0, oCnn, "", True)
 
 			'Windows-Domain-Benutzername
-			_App.NetObjects.Access.UpdateTableBinaryItem(oCnn, "tblUser", "DomainUser", clsGlobalFunctions.TextStringToByteArray(User.DomainUser.ToBase64), "GUID_User=" & clsGlobalFunctions.FormatGUID(GUID_User, oCnn, ",", True), 0, oCnn, "", True)
+			_App.NetObjects.Access.UpdateTableBinaryItem(oCnn, "tblUser", "DomainUser", clsGlobalFunctions.TextStringToByteArray(clsGlobalFunctions.ToBase64(User.DomainUser)), "GUID_User=" & clsGlobalFunctions.FormatGUID(GUID_User, oCnn, ",", True), 0, oCnn, "", True)
 
 			'Darf SQL-Updates robieren
 			_App.NetObjects.Access.UpdateTableBinaryItem(oCnn, "tblUser", "SQLUpdate", clsGlobalFunctions.TextStringToByteArray(IIf(User.SQLUpdate, "1", "0")), "GUID_User=" & clsGlobalFunctions.FormatGUID(GUID_User, oCnn, ",", True), 0, oCnn, "", True)
@@ -349,7 +349,7 @@ Partial Public Class frmAssiInitDataBase
 			Select Case _App.NetObjects.Access.DBMS(oCnn)
 				Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer,
 						 NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostgreSQL,
-						 NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostgreSQL16
+						 NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
 					InsertDataset_Insert_Bulk(oCnn, Tab, dat)
 				Case Else
 					lstResults.Items.Add("FEHLER: Für dieses Datenbanksystem können keine Stammdaten importiert werden.")

@@ -86,7 +86,7 @@ Partial Public Class frmAssiInitDataBase
         For Each oRow As DataRow In oDataTable.Rows
             iRow = iRow + 1
 
-            If _App.NetObjects.Access.DBMS(oCnn) = Enums.eDBMS.Oracle Then
+            If _App.NetObjects.Access.DBMS(oCnn) = Enums.eDBMS.eOracle Then
                 'Nachbearbeiten der MEMO Felder
                 If oMemoFields.Count > 0 Then
                     ' The int key WHERE assumes the row's key equals its 1-based position iRow.
@@ -173,7 +173,7 @@ Partial Public Class frmAssiInitDataBase
                             sValue = "'" & oRow.Item(oCol.ColumnName).ToString.Replace("'", "''") & "'"
                             'https://stackoverflow.com/questions/8152195/how-to-handle-null-character-when-inserting-into-oracle-database
                             sValue = sValue.Replace(vbNullChar, "")
-                            If _App.NetObjects.Access.DBMS(oCnn) = Enums.eDBMS.Oracle Then
+                            If _App.NetObjects.Access.DBMS(oCnn) = Enums.eDBMS.eOracle Then
                                 ' Here the length includes the enclosing quotes and doubled
                                 ' apostrophes, so a 3,999-character text with no apostrophes is
                                 ' 4,001 long and goes the CLOB route. The bulk path measures the
@@ -260,7 +260,7 @@ Partial Public Class frmAssiInitDataBase
             oDataRowInsert = oDataTableInsert.NewRow
             iRow = iRow + 1
 
-            If _App.NetObjects.Access.DBMS(oCnn) = Enums.eDBMS.Oracle Then
+            If _App.NetObjects.Access.DBMS(oCnn) = Enums.eDBMS.eOracle Then
                 'Nachbearbeiten der MEMO Felder
                 If oMemoFields.Count > 0 Then
                     ' Same WHERE rule as the row-by-row insert: int keys are matched against the
@@ -349,7 +349,7 @@ Partial Public Class frmAssiInitDataBase
                                 oValue = CBool(NZ(oRow.Item(oCol.ColumnName), 0))
                             Case Else
                                 Dim sValue As String = oRow.Item(oCol.ColumnName).ToString.Replace("'", "''")
-                                If _App.NetObjects.Access.DBMS(oCnn) = Enums.eDBMS.Oracle Then
+                                If _App.NetObjects.Access.DBMS(oCnn) = Enums.eDBMS.eOracle Then
                                     Dim sValue_Input As String = oRow.Item(oCol.ColumnName).ToString
                                     If oMemoFields.Contains(oCol.ColumnName.ToUpper) AndAlso sValue_Input.Length > 4000 Then
                                         'Oracle Clob Update für Memo Felder 
@@ -378,7 +378,7 @@ Partial Public Class frmAssiInitDataBase
                     End If
 
                     Select Case _App.NetObjects.Access.DBMS(oCnn)
-                        Case Enums.eDBMS.Oracle
+                        Case Enums.eDBMS.eOracle
                             Select Case oCol.DataType.Name.ToLower
                                 Case "Boolean".ToLower
                                     ' Oracle receives booleans as 1/0. DBNull is passed through
@@ -394,9 +394,9 @@ Partial Public Class frmAssiInitDataBase
                                     End If
                             End Select
 
-                        Case Enums.eDBMS.SQLServer
-                        Case Enums.eDBMS.PostgreSQL
-                        Case Enums.eDBMS.Access
+                        Case Enums.eDBMS.eSQLServer
+                        Case Enums.eDBMS.ePostGreSQL
+                        Case Enums.eDBMS.eAccess
                     End Select
 
                     oDataRowInsert(oCol.ColumnName) = oValue
@@ -434,17 +434,17 @@ Partial Public Class frmAssiInitDataBase
 
         '----------
         Select Case _App.NetObjects.Access.DBMS(oCnn)
-            Case Enums.eDBMS.Oracle
+            Case Enums.eDBMS.eOracle
                 _App.NetObjects.Access.OracleBulkInsert(oCnn, oTable.TableName, oDataTableInsert, _App.Database.CommandTimeOut, Nothing, 0, oTable.BulkRemoveDoubleQuotes)
-            Case Enums.eDBMS.SQLServer
-                _App.NetObjects.Access.SQLBulkInsert(CType(oCnn, SqlConnection), oTable.TableName, oDataTableInsert, _App.Database.CommandTimeOut, Nothing, 0, oTable.BulkRemoveDoubleQuotes)
-            Case Enums.eDBMS.PostgreSQL
+            Case Enums.eDBMS.eSQLServer
+                _App.NetObjects.Access.SQLBulkInsert(CType(oCnn, System.Data.SqlClient.SqlConnection), oTable.TableName, oDataTableInsert, _App.Database.CommandTimeOut, Nothing, 0, oTable.BulkRemoveDoubleQuotes)
+            Case Enums.eDBMS.ePostGreSQL
                 Dim oCnnPostgres As Npgsql.NpgsqlConnection = oCnn
                 ' Only the PostgreSQL branch opens the connection itself. The Oracle and SQL
                 ' Server calls get the connection as passed in.
                 If oCnnPostgres.State <> ConnectionState.Open Then oCnnPostgres.Open()
                 _App.NetObjects.Access.PostgreSQLBulkInsert(oCnnPostgres, oTable.TableName, oDataTableInsert, oTable.BulkRemoveDoubleQuotes)
-            Case Enums.eDBMS.Access
+            Case Enums.eDBMS.eAccess
         End Select
     End Sub
 

@@ -228,7 +228,7 @@ Partial Class frmAssiInitDataBase
         txtDataBase.Name = "txtDataBase"
         txtDataBase.Size = New Size(616, 21)
         txtDataBase.TabIndex = 0
-        txtDataBase.Type = Eingabe.eType.Standard
+        txtDataBase.Type = Eingabe.eType.Textbox
         txtDataBase.Value = ""
         ' 
         ' GridGrouping

@@ -89,9 +89,9 @@ Partial Public Class frmAssiInitDataBase
     ''' elements can still be replaced at run time, and that change would affect every open
     ''' instance.
     ''' </summary>
-    Private Shared ReadOnly _StammdatenTabellen() As clsTables.eTables = {clsTables.eTables.tabAmtsgericht,
-                                                                          clsTables.eTables.tabArtDesGebaeudeteils,
-                                                                          clsTables.eTables.tabBestand, clsTables.eTables.tabBodenart}
+    Private Shared ReadOnly _StammdatenTabellen() As clsTables.eTables = {clsTables.eTables.tblBeobachter,
+                                                                          clsTables.eTables.tblHerkunft,
+                                                                          clsTables.eTables.tblSammlung, clsTables.eTables.tblAtlas}
 
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)

@@ -44,8 +44,8 @@ Namespace DevEx
 
             ' Other application types keep the form title set in the designer.
             Select Case _App.Version.AppType
-                Case clsEnums.eAppType.MultiBaseCS_Home : Me.Text = "Aktivierung MultiBaseCS Home"
-                Case clsEnums.eAppType.MultiBaseCS_Professional : Me.Text = "Aktivierung MultiBaseCS Professional"
+                Case clsEnums.eAppType.Home : Me.Text = "Aktivierung MultiBaseCS Home"
+                Case clsEnums.eAppType.Professional : Me.Text = "Aktivierung MultiBaseCS Professional"
             End Select
 
             RefreshDesign()
@@ -145,13 +145,13 @@ Namespace DevEx
                     If UserName.Trim = "" Then
                         clsTaskDialog.ZeigeMeldung(Nothing, "Kein Benutzername angegeben", "Bitte geben Sie Ihren Benutzernamen für das MultiBaseCS Benutzerkonto an.", "Produktaktivierung", Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Warning, Windows.Forms.MessageBoxDefaultButton.Button1)
                         e.Cancel = True
-                        txtUserName.FocusEditor()
+                        txtUserName.Focus()
                         Exit Sub
                     End If
                     If Password.Trim = "" Then
                         clsTaskDialog.ZeigeMeldung(Nothing, "Kein Kennwort angegeben", "Bitte geben Sie Ihr Kennwort für das MultiBaseCS Benutzerkonto an.", "Produktaktivierung", Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Warning, Windows.Forms.MessageBoxDefaultButton.Button1)
                         e.Cancel = True
-                        txtPassword.FocusEditor()
+                        txtPassword.Focus()
                         Exit Sub
                     End If
                     ' The username is saved before the online check, so it is kept even when the
@@ -182,7 +182,7 @@ Namespace DevEx
                     ' moves on to the finish page. A message from the service is shown in
                     ' preference to the generic text.
                     Select Case LicenseData.Status
-                        Case clsUserLicense.eLicenseStatus.UnkownLicense
+                        Case clsUserLicense.eLicenseStatus.DataNotValid
                             If LicenseData.ErrMsg.Trim <> "" Then
                                 clsTaskDialog.ZeigeMeldung(Nothing, "Benutzerdaten ungültig", LicenseData.ErrMsg.Trim, "Produktaktivierung", Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Warning, Windows.Forms.MessageBoxDefaultButton.Button1)
                             Else
@@ -191,7 +191,7 @@ Namespace DevEx
                             e.Cancel = True
                             Exit Sub
 
-                        Case clsUserLicense.eLicenseStatus.TransmitterError, clsUserLicense.eLicenseStatus.PreprocessorError
+                        Case clsUserLicense.eLicenseStatus.HasError, clsUserLicense.eLicenseStatus.HasErrorNoLicense
                             If LicenseData.ErrMsg.Trim <> "" Then
                                 clsTaskDialog.ZeigeMeldung(Nothing, "Verarbeitung fehlgeschlagen", LicenseData.ErrMsg.Trim, "Produktaktivierung", Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Warning, Windows.Forms.MessageBoxDefaultButton.Button1)
                             Else
@@ -230,7 +230,7 @@ Namespace DevEx
         End Sub
 
         Private Sub WizardControl_Help(ByVal sender As Object, ByVal e As EventArgs) Handles WizardControl.Help
-            _App.System.ShowHelp(clsEnums.eHelpContext.ProduktaktivierungLizenzServer, "")
+            _App.System.ShowHelp(clsEnums.eHelpContext.Installation_Produktaktivierung, "")
         End Sub
 
         Private Sub lblAccountLink_Click(sender As Object, e As EventArgs) Handles lblAccountLink.Click

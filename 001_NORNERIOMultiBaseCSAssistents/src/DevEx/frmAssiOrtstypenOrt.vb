@@ -34,9 +34,9 @@ Namespace DevEx
                     If _App.UserRights.AllowEditFFHOrte = True Then Return True
                 Else
                     If _Ort Is Nothing Then
-                        Return _App.User.HasRights(clsEnums.eUserRights.OrteAddNewOrt, "", "", "")
+                        Return _App.User.HasRights(clsEnums.eUserRights.eAddNewOrt, "", "", "")
                     Else
-                        Return _App.User.HasRights(clsEnums.eUserRights.OrteEditAllOrte, _Ort.GUID_User, "", "")
+                        Return _App.User.HasRights(clsEnums.eUserRights.eEditOrt, _Ort.GUID_User, "", "")
                     End If
                 End If
                 Return False
@@ -285,7 +285,7 @@ Namespace DevEx
             oDataSet.Dispose()
 
             With DataGridView
-                .BreiteAusfuellen = Standard.Controls.DevEx.GridEx.eBreiteAusfuellen.Alle
+                .BreiteAusfuellen = Standard.Controls.DevEx.GridEx.eBreiteAusfuellen.Immer
                 .AllowUserEditColumnPositions = False
                 .AllowUserResizeColumns = False
                 .AllowUserResizeRows = False

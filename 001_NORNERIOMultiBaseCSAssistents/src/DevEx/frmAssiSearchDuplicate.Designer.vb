@@ -569,7 +569,7 @@ Partial Class frmAssiSearchDuplicate
         Me.cboRoundCoords.SelectOnFocus = True
         Me.cboRoundCoords.Size = New System.Drawing.Size(336, 21)
         Me.cboRoundCoords.TabIndex = 26
-        Me.cboRoundCoords.Type = Global.NORNERIO.Standard.Controls.DevEx.Eingabe.eType.ComboBox_Int32_CanInputOtherValues
+        Me.cboRoundCoords.Type = Global.NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         '
         'rootDuplikatsuche
         '

@@ -108,11 +108,11 @@ Public Class frmAssiSearchDuplicate
     End Sub
 
     Private Sub WizardControl_Help(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WizardControl.Help
-        _App.System.ShowHelp(eHelp_Export, "")
+        _App.System.ShowHelp(eHelpContext.Liste_Duplikatsuche, "")
     End Sub
 
     Private Sub frmAssiSearchDuplicate_HelpRequested(sender As System.Object, hlpevent As System.Windows.Forms.HelpEventArgs) Handles MyBase.HelpRequested
-        _App.System.ShowHelp(eHelp_Export, "")
+        _App.System.ShowHelp(eHelpContext.Liste_Duplikatsuche, "")
     End Sub
 
 End Class

@@ -57,7 +57,7 @@ Namespace DevEx
         ''' </summary>
         ReadOnly Property EPSG As eKnownEPSGSystems
             Get
-                Return eKnownEPSGSystems.WGS84
+                Return eKnownEPSGSystems.Geogr_Koordinaten_WGS_84
             End Get
         End Property
 
@@ -104,7 +104,7 @@ Namespace DevEx
             ' Prefilling the current path lets the dialog open at the previous choice. The filter
             ' follows the mode.
             FileName = txtGPXFile.Value
-            DialogType = Eingabe.eDialogType.OpenFile
+            DialogType = Eingabe.eDialogType.OpenFileDialog
             FilterIndex = 1
             Select Case _Modus
                 Case eModus.GPX
@@ -287,7 +287,7 @@ Namespace DevEx
         ''' a failed finish leaves the earlier values in place.
         ''' </summary>
         Private Function SetFinishData() As Boolean
-            Dim Functions As New clsFunctions
+            Dim Functions As New NORNERIO.Standard.GIS.clsFunctions
             Dim Item As clsXMLGeometryItem
             Dim ListItem As ListItem
             Dim Geo As Geometry

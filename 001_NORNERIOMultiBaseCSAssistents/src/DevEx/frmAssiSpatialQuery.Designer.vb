@@ -308,7 +308,7 @@ Partial Class frmAssiSpatialQuery
         Me.cboBuffer.Name = "cboBuffer"
         Me.cboBuffer.Size = New System.Drawing.Size(438, 20)
         Me.cboBuffer.TabIndex = 10
-        Me.cboBuffer.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Ganzzahl
+        Me.cboBuffer.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'rootGeometries
         '

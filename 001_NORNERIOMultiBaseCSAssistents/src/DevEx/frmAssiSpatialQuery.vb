@@ -135,7 +135,7 @@ Public Class frmAssiSpatialQuery
                 .IsShowAppendItem = False
 
                 Select Case _App.Database.DBMS
-                    Case eDBMS.Access
+                    Case eDBMS.eAccess
                         ' On Access both sides are passed through UPPER; the other branch compares
                         ' the login as written.
                         .IDUserOffizell = _App.NetObjects.Access.ExecuteScalar(_App.Database.OLEDBConnection, "SELECT ID_User FROM tblUser WHERE UPPER(Login)=UPPER('Admin')", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
@@ -223,10 +223,10 @@ Public Class frmAssiSpatialQuery
         Get
 
             If optDataBase.Checked Then
-                Return eDataSourceMode.Datenbank_Gesamt
+                Return eDataSourceMode.DataBase
 
             Else
-                Return eDataSourceMode.Datenbank_Aktuell
+                Return eDataSourceMode.ActiveFilter
             End If
 
         End Get
@@ -1150,7 +1150,7 @@ Public Class frmAssiSpatialQuery
     End Sub
 
     Private Sub WizardControl_Help(ByVal sender As Object, ByVal e As System.EventArgs) Handles WizardControl.Help
-        Application.System.ShowHelp(eHelpContext.Assi_Filter, "")
+        Application.System.ShowHelp(eHelpContext.Liste_Filterassistent, "")
     End Sub
 
 

@@ -190,7 +190,7 @@ Partial Class frmAssiUpdateGeometriesFromShape
         cboDataTable.SelectOnFocus = True
         cboDataTable.Size = New Size(452, 21)
         cboDataTable.TabIndex = 1
-        cboDataTable.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.GridLookUpEdit
+        cboDataTable.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         ' 
         ' rootShapeFile
         ' 
@@ -338,7 +338,7 @@ Partial Class frmAssiUpdateGeometriesFromShape
         cboShapeField_GUID_Ort.SelectOnFocus = True
         cboShapeField_GUID_Ort.Size = New Size(452, 21)
         cboShapeField_GUID_Ort.TabIndex = 0
-        cboShapeField_GUID_Ort.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.GridLookUpEdit
+        cboShapeField_GUID_Ort.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         ' 
         ' cboShapeField_Bezeichnung
         ' 
@@ -351,7 +351,7 @@ Partial Class frmAssiUpdateGeometriesFromShape
         cboShapeField_Bezeichnung.SelectOnFocus = True
         cboShapeField_Bezeichnung.Size = New Size(452, 21)
         cboShapeField_Bezeichnung.TabIndex = 1
-        cboShapeField_Bezeichnung.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.GridLookUpEdit
+        cboShapeField_Bezeichnung.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         ' 
         ' cboShapeField_Nummer
         ' 
@@ -364,7 +364,7 @@ Partial Class frmAssiUpdateGeometriesFromShape
         cboShapeField_Nummer.SelectOnFocus = True
         cboShapeField_Nummer.Size = New Size(452, 21)
         cboShapeField_Nummer.TabIndex = 2
-        cboShapeField_Nummer.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.GridLookUpEdit
+        cboShapeField_Nummer.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         ' 
         ' cboShapeField_Synonyme
         ' 
@@ -377,7 +377,7 @@ Partial Class frmAssiUpdateGeometriesFromShape
         cboShapeField_Synonyme.SelectOnFocus = True
         cboShapeField_Synonyme.Size = New Size(452, 21)
         cboShapeField_Synonyme.TabIndex = 3
-        cboShapeField_Synonyme.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.GridLookUpEdit
+        cboShapeField_Synonyme.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         ' 
         ' cboShapeField_IDOrtFFHBFN
         ' 
@@ -390,7 +390,7 @@ Partial Class frmAssiUpdateGeometriesFromShape
         cboShapeField_IDOrtFFHBFN.SelectOnFocus = True
         cboShapeField_IDOrtFFHBFN.Size = New Size(452, 21)
         cboShapeField_IDOrtFFHBFN.TabIndex = 4
-        cboShapeField_IDOrtFFHBFN.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.GridLookUpEdit
+        cboShapeField_IDOrtFFHBFN.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         ' 
         ' chkSearchSubFolder
         ' 
@@ -564,7 +564,7 @@ Partial Class frmAssiUpdateGeometriesFromShape
         cboShapeField_x.SelectOnFocus = True
         cboShapeField_x.Size = New Size(452, 21)
         cboShapeField_x.TabIndex = 3
-        cboShapeField_x.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.GridLookUpEdit
+        cboShapeField_x.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         ' 
         ' cboShapeField_y
         ' 
@@ -577,7 +577,7 @@ Partial Class frmAssiUpdateGeometriesFromShape
         cboShapeField_y.SelectOnFocus = True
         cboShapeField_y.Size = New Size(452, 21)
         cboShapeField_y.TabIndex = 4
-        cboShapeField_y.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.GridLookUpEdit
+        cboShapeField_y.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         ' 
         ' rootDatenuebernahme
         ' 

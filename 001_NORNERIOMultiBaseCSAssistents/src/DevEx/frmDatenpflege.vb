@@ -268,7 +268,7 @@ Public Class frmDatenpflege
 
     Private Sub FormFooterStyle_HelpButtonClick() Handles FormFooterStyle.HelpButtonClick
 
-        _App.System.ShowHelp(clsEnums.eHelpContext.iddDatenpflege, "")
+        _App.System.ShowHelp(clsEnums.eHelpContext.Werkzeuge_Dienstprogramme, "")
 
     End Sub
 

@@ -250,7 +250,7 @@ Namespace DevEx
 			Cancel = False
 
 			sFileName = txtPfadBriefe.Value
-			DialogType = Eingabe.eDialogType.OrdnerÖffnen
+			DialogType = Eingabe.eDialogType.FolderBrowserDialog
 			Title = "Verzeichnis wählen..."
 		End Sub
 
@@ -268,7 +268,7 @@ Namespace DevEx
 			Cancel = False
 
 			sFileName = txtPfadImporte.Value
-			DialogType = Eingabe.eDialogType.OrdnerÖffnen
+			DialogType = Eingabe.eDialogType.FolderBrowserDialog
 			Title = "Verzeichnis wählen..."
 		End Sub
 
@@ -286,7 +286,7 @@ Namespace DevEx
 			Cancel = False
 
 			sFileName = txtPfadEditor.Value
-			DialogType = Eingabe.eDialogType.DateiÖffnen
+			DialogType = Eingabe.eDialogType.OpenFileDialog
 			' Only executables can be chosen; FilterIndex selects this single filter entry.
 			FileFilter = "Ausführbare Dateien / Programme (*.exe)|*.exe"
 			FilterIndex = 1

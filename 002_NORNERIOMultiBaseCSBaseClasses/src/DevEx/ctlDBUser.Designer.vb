@@ -88,7 +88,7 @@ Partial Class ctlDBUser
         ' 
         grpGitter.EnableIndentsWithoutBorders = DevExpress.Utils.DefaultBoolean.True
         grpGitter.GroupStyle = DevExpress.Utils.GroupStyle.Light
-        grpGitter.HeaderButtonsLocation = DevExpress.Utils.GroupElementLocation.Far
+        grpGitter.HeaderButtonsLocation = DevExpress.Utils.GroupElementLocation.AfterText
         grpGitter.Items.AddRange(New DevExpress.XtraLayout.BaseLayoutItem() {itemGrid})
         grpGitter.Location = New Point(0, 0)
         grpGitter.Name = "grpGitter"

@@ -93,7 +93,7 @@ Partial Class frmFFHEditMapType
         cboMapType.IsReadOnly = False
         cboMapType.Location = New Point(80, 56)
         cboMapType.Name = "cboMapType"
-        cboMapType.Type = Standard.Controls.DevEx.Eingabe.eType.ComboBox
+        cboMapType.Type = Standard.Controls.DevEx.Eingabe.eType.DropDownList
         cboMapType.Size = New Size(324, 20)
         cboMapType.TabIndex = 1
         cboMapType.Value = ""
@@ -107,7 +107,7 @@ Partial Class frmFFHEditMapType
         cboMapMode.IsReadOnly = False
         cboMapMode.Location = New Point(80, 29)
         cboMapMode.Name = "cboMapMode"
-        cboMapMode.Type = Standard.Controls.DevEx.Eingabe.eType.ComboBox
+        cboMapMode.Type = Standard.Controls.DevEx.Eingabe.eType.DropDownList
         cboMapMode.Size = New Size(324, 20)
         cboMapMode.TabIndex = 0
         cboMapMode.Value = ""

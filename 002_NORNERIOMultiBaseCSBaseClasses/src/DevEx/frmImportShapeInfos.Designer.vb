@@ -126,7 +126,7 @@ Partial Class frmImportShapeInfos
 		Me.txtShapeFile.Name = "txtShapeFile"
 		Me.txtShapeFile.Size = New System.Drawing.Size(370, 21)
 		Me.txtShapeFile.TabIndex = 0
-		Me.txtShapeFile.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Dateiname
+		Me.txtShapeFile.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.FileOpen
 		Me.txtShapeFile.Value = ""
 		'
 		'cboEPSGShape
@@ -150,7 +150,7 @@ Partial Class frmImportShapeInfos
 		Me.txtShapeField.Name = "txtShapeField"
 		Me.txtShapeField.Size = New System.Drawing.Size(370, 21)
 		Me.txtShapeField.TabIndex = 2
-		Me.txtShapeField.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Liste
+		Me.txtShapeField.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
 		Me.txtShapeField.Value = ""
 		'
 		'txtDataBaseFilter
@@ -164,7 +164,7 @@ Partial Class frmImportShapeInfos
 		Me.txtDataBaseFilter.Name = "txtDataBaseFilter"
 		Me.txtDataBaseFilter.Size = New System.Drawing.Size(370, 82)
 		Me.txtDataBaseFilter.TabIndex = 7
-		Me.txtDataBaseFilter.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Dateiname
+		Me.txtDataBaseFilter.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.FileOpen
 		Me.txtDataBaseFilter.Value = ""
 		'
 		'txtDataBaseField
@@ -177,7 +177,7 @@ Partial Class frmImportShapeInfos
 		Me.txtDataBaseField.Name = "txtDataBaseField"
 		Me.txtDataBaseField.Size = New System.Drawing.Size(370, 21)
 		Me.txtDataBaseField.TabIndex = 3
-		Me.txtDataBaseField.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Liste
+		Me.txtDataBaseField.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
 		Me.txtDataBaseField.Value = ""
 		'
 		'txtDetailFieldName
@@ -190,7 +190,7 @@ Partial Class frmImportShapeInfos
 		Me.txtDetailFieldName.Name = "txtDetailFieldName"
 		Me.txtDetailFieldName.Size = New System.Drawing.Size(370, 21)
 		Me.txtDetailFieldName.TabIndex = 4
-		Me.txtDetailFieldName.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Dateiname
+		Me.txtDetailFieldName.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.FileOpen
 		Me.txtDetailFieldName.Value = ""
 		'
 		'txtPraefix
@@ -203,7 +203,7 @@ Partial Class frmImportShapeInfos
 		Me.txtPraefix.Name = "txtPraefix"
 		Me.txtPraefix.Size = New System.Drawing.Size(370, 21)
 		Me.txtPraefix.TabIndex = 5
-		Me.txtPraefix.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Dateiname
+		Me.txtPraefix.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.FileOpen
 		Me.txtPraefix.Value = ""
 		'
 		'cboReplaceInfos

@@ -202,17 +202,17 @@ Public Class frmImportShapeInfos
 			' degrees, and 6,000,000 or more as UTM 33.
 			Breite = (_ShapeFile.Ausdehnung.MaxX + _ShapeFile.Ausdehnung.MinX) / 2
 			If Breite < 180 Then
-				cboEPSGShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.WGS84_Geografisch
+				cboEPSGShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84
 			ElseIf Breite < 3000000 Then
-				cboEPSGShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.DHDN_Gauss_Kruger_Zone2
+				cboEPSGShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.Gauß_Krueger_Bessel_2_Streifen
 			ElseIf Breite < 4000000 Then
-				cboEPSGShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.DHDN_Gauss_Kruger_Zone3
+				cboEPSGShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.Gauß_Krueger_Bessel_3_Streifen
 			ElseIf Breite < 5000000 Then
-				cboEPSGShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.DHDN_Gauss_Kruger_Zone4
+				cboEPSGShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.Gauß_Krueger_Bessel_4_Streifen
 			ElseIf Breite < 6000000 Then
-				cboEPSGShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.DHDN_Gauss_Kruger_Zone5
+				cboEPSGShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.Gauß_Krueger_Bessel_5_Streifen
 			Else
-				cboEPSGShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.ETRS89_UTM_33
+				cboEPSGShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.UTM_ETRS_89_Zone_33_N
 			End If
 		End If
 
@@ -240,7 +240,7 @@ Public Class frmImportShapeInfos
 
 	Private Sub txtShapeFile_FileDialog(ByRef Cancel As Boolean, ByRef DialogType As Eingabe.eDialogType, ByRef Title As String, ByRef FileFilter As String, ByRef FilterIndex As Integer, ByRef sFileName As String, ByRef OverwritePromt As Boolean) Handles txtShapeFile.FileDialog
 		Cancel = False
-		DialogType = Eingabe.eDialogType.OpenDialog
+		DialogType = Eingabe.eDialogType.OpenFileDialog
 		Title = "Shape-Datei auswählen ..."
 		FileFilter = "ESRI Shape-Datei (*.shp)|*.shp"
 		FilterIndex = 1

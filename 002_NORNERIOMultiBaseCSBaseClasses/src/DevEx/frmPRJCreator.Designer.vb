@@ -118,7 +118,7 @@ Partial Class frmPRJCreator
         txtMainDirectory.Name = "txtMainDirectory"
         txtMainDirectory.Size = New Size(302, 21)
         txtMainDirectory.TabIndex = 0
-        txtMainDirectory.Type = Standard.Controls.DevEx.Eingabe.eType.Dateiname
+        txtMainDirectory.Type = Standard.Controls.DevEx.Eingabe.eType.FileOpen
         txtMainDirectory.Value = ""
         ' 
         ' cboEPSG
@@ -126,7 +126,7 @@ Partial Class frmPRJCreator
         cboEPSG.AccessibleDescription = "Referenzsystem, das in die Projektionsdateien geschrieben wird."
         cboEPSG.AccessibleName = "Referenzsystem"
         cboEPSG.AllowedSystems = ""
-        cboEPSG.EPSG = Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.MGI_GK_West
+        cboEPSG.EPSG = Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Unbekannt
         cboEPSG.Location = New Point(120, 58)
         cboEPSG.Name = "cboEPSG"
         cboEPSG.NotAllowedSystems = ""

@@ -369,7 +369,6 @@ Namespace Softwarekomponenten
          Using FBD As New FolderBrowserDialog
             FBD.Description = "Ordner für die Aufstellung der " &
                               "Softwarekomponenten (Excel, HTML und CycloneDX)"
-            FBD.UseDescriptionForTitle = True
             FBD.ShowNewFolderButton = True
             ' The dialog starts in the user's documents folder.
             FBD.SelectedPath = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)

@@ -566,21 +566,21 @@ Namespace Softwarekomponenten
         ''' <summary>Die Anzahl der Komponenten, die nicht unsere eigenen sind.</summary>
         Public ReadOnly Property AnzahlDrittanbieter As Integer
             Get
-                Return Komponenten.Count(Function(k) Not k.Eigen)
+                Return Komponenten.Where(Function(k) Not k.Eigen).Count()
             End Get
         End Property
 
         ''' <summary>Die Anzahl der Komponenten, die wir selbst erstellen und unterhalten.</summary>
         Public ReadOnly Property AnzahlEigen As Integer
             Get
-                Return Komponenten.Count(Function(k) k.Eigen)
+                Return Komponenten.Where(Function(k) k.Eigen).Count()
             End Get
         End Property
 
         ''' <summary>Die Anzahl der Binärdateien.</summary>
         Public ReadOnly Property AnzahlBinaerdateien As Integer
             Get
-                Return Dateien.Count(Function(d) d.IstBinaerdatei)
+                Return Dateien.Where(Function(d) d.IstBinaerdatei).Count()
             End Get
         End Property
 

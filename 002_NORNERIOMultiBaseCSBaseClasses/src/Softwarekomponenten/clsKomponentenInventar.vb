@@ -102,7 +102,7 @@ Namespace Softwarekomponenten
             ' Sharing write and delete lets the hash be taken while another process holds the file
             ' open.
             Using Strom As New System.IO.FileStream(Datei, System.IO.FileMode.Open, System.IO.FileAccess.Read, System.IO.FileShare.ReadWrite Or System.IO.FileShare.Delete)
-                Return Convert.ToHexString(SHA256.HashData(Strom)).ToLowerInvariant()
+                Return BitConverter.ToString(SHA256.Create().ComputeHash(Strom)).Replace("-", "").ToLowerInvariant()
             End Using
         End Function
 

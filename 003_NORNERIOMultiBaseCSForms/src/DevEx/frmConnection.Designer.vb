@@ -162,7 +162,7 @@ Partial Class frmConnection
         Me.txtFileName.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.txtFileName.BorderStyle = DevExpress.XtraEditors.Controls.BorderStyles.NoBorder
-        Me.txtFileName.DialogType = NORNERIO.Standard.Controls.DevEx.EingabeFileDialog.eDialogType.OpenFileDialog
+        Me.txtFileName.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.FileOpen
         Me.txtFileName.FileDialog_FileFilter = "Alle Dateien|*.*"
         Me.txtFileName.FileDialog_FilterIndex = 1
         Me.txtFileName.FileDialog_FolderBrowserDescription = "Bitte wählen Sie ein Verzeichnis aus."

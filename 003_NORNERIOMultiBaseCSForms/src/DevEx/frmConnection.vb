@@ -15,12 +15,12 @@ Public Class frmConnection
             If rgConnectionType.SelectedIndex = 1 Then
                 Dim strExt As String = IO.Path.GetExtension(Filename).Trim.ToLower
                 If strExt = ".udl".ToLower OrElse strExt = ".PostgreSQL".ToLower OrElse strExt = ".ConnectionString".ToLower Then
-                    Return BaseClasses.clsEnums.eConnectionType.UDL
+                    Return BaseClasses.clsEnums.eConnectionType.UDLFile
                 Else
-                    Return BaseClasses.clsEnums.eConnectionType.StandardDataBaseFile
+                    Return BaseClasses.clsEnums.eConnectionType.File
                 End If
             Else
-                Return BaseClasses.clsEnums.eConnectionType.StandardDataBase
+                Return BaseClasses.clsEnums.eConnectionType.ConnectionString
             End If
         End Get
     End Property
@@ -179,13 +179,13 @@ Public Class frmConnection
         If _App.Version.INIFileData.Default_ConnectionString_DataBase.Trim <> "" Then
             Entry.FromConnectionString(_App.Version.INIFileData.Default_ConnectionString_DataBase.Trim)
             Select Case Entry.DBMS
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSAccess2000
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess
                     iImage = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.myMDB_Image)
 
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSAccess2007_xxx
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess
                     iImage = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.myACCDB_Image)
 
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSSQLServer2008_xxx
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                     iImage = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.SQLServerDB2_Image)
 
                 Case Else
@@ -208,13 +208,13 @@ Public Class frmConnection
 
                 Entry.FromConnectionString(_App.Version.INIFileData.ConnectionStrings(strEntryName).ConnectionString.Trim)
                 Select Case Entry.DBMS
-                    Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSAccess2000
+                    Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess
                         iImage = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.myMDB_Image)
 
-                    Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSAccess2007_xxx
+                    Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess
                         iImage = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.myACCDB_Image)
 
-                    Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSSQLServer2008_xxx
+                    Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                         iImage = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.SQLServerDB2_Image)
 
                     Case Else
@@ -228,7 +228,8 @@ Public Class frmConnection
             rgConnectionType.Enabled = True
         End If
 
-        Dim services As ServiceProcess.ServiceController() = ServiceProcess.ServiceController.GetServices()
+        Dim services As ServiceProcess.ServiceController() = {}
+        Try : services = ServiceProcess.ServiceController.GetServices() : Catch ex As NotImplementedException : End Try ' Mono on Linux lists no Windows services.
         For Each scTemp As ServiceProcess.ServiceController In services
 
             ' The service is found by display name, ignoring case, and only the first match is
@@ -481,14 +482,14 @@ Public Class frmConnection
             Exit Sub
         Else
             Select Case ConnectionType
-                Case BaseClasses.clsEnums.eConnectionType.StandardDataBaseFile, BaseClasses.clsEnums.eConnectionType.UDL
+                Case BaseClasses.clsEnums.eConnectionType.File, BaseClasses.clsEnums.eConnectionType.UDLFile
                     ' UDL files are stored as StandardDataBaseFile too. Only the file path tells
                     ' them apart.
-                    _App.NetObjects.Registry.Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "DataBaseType", BaseClasses.clsEnums.eConnectionType.StandardDataBaseFile)
+                    _App.NetObjects.Registry.Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "DataBaseType", BaseClasses.clsEnums.eConnectionType.File)
                     'letzte Connection File in der Registry speichern
                     _App.NetObjects.Registry.Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "LastOpenFile", Filename)
                 Case Else
-                    _App.NetObjects.Registry.Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "DataBaseType", BaseClasses.clsEnums.eConnectionType.StandardDataBase)
+                    _App.NetObjects.Registry.Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "DataBaseType", BaseClasses.clsEnums.eConnectionType.ConnectionString)
                     ' The connection string is saved only when the server list is showing and a
                     ' row is chosen.
                     If txtConnectionFilter.Visible AndAlso txtConnectionFilter.EditValue IsNot Nothing Then
@@ -540,7 +541,7 @@ Public Class frmConnection
         ' In file mode the UDL-specific entry wins, and LastOpenFile is the fallback. Setting
         ' txtFileName.Value fires ValueChanged, which writes LastOpenFile again.
         Select Case ConnectionType
-            Case BaseClasses.clsEnums.eConnectionType.StandardDataBaseFile, BaseClasses.clsEnums.eConnectionType.UDL
+            Case BaseClasses.clsEnums.eConnectionType.File, BaseClasses.clsEnums.eConnectionType.UDLFile
                 ' Show file name and hide database selection
                 Me.txtFileName.Visible = True
                 Me.txtConnectionFilter.Visible = False
@@ -630,11 +631,11 @@ Public Class frmConnection
     End Sub
 
     Private Sub frmConnection_HelpButtonClicked(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles Me.HelpButtonClicked
-        _App.System.ShowHelp(BaseClasses.clsEnums.eHelpContext.OpenMultiBaseCS, "")
+        _App.System.ShowHelp(BaseClasses.clsEnums.eHelpContext.Anwendung_Uebersicht, "")
     End Sub
 
     Private Sub cmdHilfe_Click(sender As Object, e As System.EventArgs) Handles cmdHilfe.Click
-        _App.System.ShowHelp(BaseClasses.clsEnums.eHelpContext.OpenMultiBaseCS, "")
+        _App.System.ShowHelp(BaseClasses.clsEnums.eHelpContext.Anwendung_Uebersicht, "")
     End Sub
 
     Private Sub frmConnection_Shown(sender As Object, e As System.EventArgs) Handles Me.Shown

@@ -195,7 +195,7 @@ Namespace DevEx
 
                 Select Case DataBaseType
 
-                    Case clsEnums.eCreateDataBaseType.LocalDB
+                    Case clsEnums.eCreateDataBaseType.SQLExpressLocalDB
                         If SQL_Server_LocalDB.Databases.Contains(Projektname) Then
                             UseWaitCursor = False
                             Me.Cursor = Cursors.Default
@@ -279,7 +279,7 @@ Namespace DevEx
                         ' existed.
                         NeueDatenbank = True
 
-                    Case clsEnums.eCreateDataBaseType.LocalDB
+                    Case clsEnums.eCreateDataBaseType.SQLExpressLocalDB
                         Datenbank = New Database(SQL_Server_LocalDB, Projektname)
                         With Datenbank
                             .DatabaseOptions.AutoShrink = False
@@ -295,7 +295,7 @@ Namespace DevEx
 
                 ' Selects the same instance the database was created on, so the wait checks the
                 ' right catalog.
-                Dim Server As Server = If(DataBaseType = clsEnums.eCreateDataBaseType.LocalDB, SQL_Server_LocalDB, SQL_Server)
+                Dim Server As Server = If(DataBaseType = clsEnums.eCreateDataBaseType.SQLExpressLocalDB, SQL_Server_LocalDB, SQL_Server)
                 ' Databases is refreshed on each poll because the cached collection would not show
                 ' the new database otherwise.
                 If Not WarteBis(Function() As Boolean
@@ -370,7 +370,7 @@ Namespace DevEx
                             End If
                         End If
                     ' LocalDB gets no login or user here.
-                    Case clsEnums.eCreateDataBaseType.LocalDB
+                    Case clsEnums.eCreateDataBaseType.SQLExpressLocalDB
                 End Select
 
                 Erfolgreich = True
@@ -408,13 +408,13 @@ Namespace DevEx
             End If
         End Sub
         Private Sub FormFooter_HelpButtonClick() Handles FormFooter.HelpButtonClick
-            _App.System.ShowHelp(clsEnums.eHelpContext.frmMultiBaseCSDataBaseCreate, "")
+            _App.System.ShowHelp(clsEnums.eHelpContext.SQL_Server_MultiBaseCS_Datenbank_anlegen, "")
         End Sub
         ''' <summary>
         ''' The title-bar help button and the footer help button open the same help context.
         ''' </summary>
         Private Sub frmCreateDataBase_HelpButtonClicked(sender As Object, e As CancelEventArgs) Handles Me.HelpButtonClicked
-            _App.System.ShowHelp(clsEnums.eHelpContext.frmMultiBaseCSDataBaseCreate, "")
+            _App.System.ShowHelp(clsEnums.eHelpContext.SQL_Server_MultiBaseCS_Datenbank_anlegen, "")
         End Sub
 
         Private Sub txtProjektName_ValueChanged(Sender As Object) Handles txtProjektName.ValueChanged
@@ -451,7 +451,7 @@ Namespace DevEx
             Dim Verzeichnis As String = ""
             Try
                 Select Case DataBaseType
-                    Case clsEnums.eCreateDataBaseType.LocalDB
+                    Case clsEnums.eCreateDataBaseType.SQLExpressLocalDB
                         Verzeichnis = _App.Version.LocalDBPath
                     Case clsEnums.eCreateDataBaseType.SQLServer
                         Verzeichnis = SQL_Server.MasterDBPath
@@ -475,7 +475,7 @@ Namespace DevEx
             Dim Fehler As String = ""
 
             Select Case DataBaseType
-                Case clsEnums.eCreateDataBaseType.LocalDB
+                Case clsEnums.eCreateDataBaseType.SQLExpressLocalDB
                     Root.Text = "Neue MultiBaseCS Datenbank anlegen (LocalDB)"
 
                 Case clsEnums.eCreateDataBaseType.SQLServer

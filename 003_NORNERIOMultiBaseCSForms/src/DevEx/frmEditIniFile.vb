@@ -377,9 +377,9 @@ Public Class frmEditIniFile
 
         ' An unrecognised DBMS falls through to the generic database icon.
         Select Case UDL.DBMS
-            Case Standard.BaseClasses.Enums.eDBMS.Oracle : Return _App.NetObjects.RessourcenFiles.GetImage(eIcons16.light_bulb_16x16)
-            Case Standard.BaseClasses.Enums.eDBMS.SQLServer : Return _App.NetObjects.RessourcenFiles.GetImage(eIcons16.vs_database_server_16x16)
-            Case Standard.BaseClasses.Enums.eDBMS.Postgres : Return _App.NetObjects.RessourcenFiles.GetImage(eIcons16.volks_database_server_16x16)
+            Case Standard.BaseClasses.Enums.eDBMS.eOracle : Return _App.NetObjects.RessourcenFiles.GetImage(eIcons16.light_bulb_16x16)
+            Case Standard.BaseClasses.Enums.eDBMS.eSQLServer : Return _App.NetObjects.RessourcenFiles.GetImage(eIcons16.vs_database_server_16x16)
+            Case Standard.BaseClasses.Enums.eDBMS.ePostGreSQL : Return _App.NetObjects.RessourcenFiles.GetImage(eIcons16.volks_database_server_16x16)
             Case Else : Return _App.NetObjects.RessourcenFiles.GetImage(eIcons16.dataset_16x16)
         End Select
     End Function

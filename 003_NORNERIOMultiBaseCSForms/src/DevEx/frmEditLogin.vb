@@ -191,7 +191,7 @@ Public Class frmEditLogin
 
     Private Sub FormFooter_HelpButtonClick() Handles FormFooter.HelpButtonClick
         Try
-            _App.System.ShowHelp(clsEnums.eHelpContext.hcEditLogin, "")
+            _App.System.ShowHelp(clsEnums.eHelpContext.Benutzerverwaltung, "")
         Catch ex As Exception
             _App.AddErrorLog(ex.Message, cErrorSource, cErrorModul, "FormFooter_HelpButtonClick", 0, 0, "", False)
         End Try
@@ -201,7 +201,7 @@ Public Class frmEditLogin
     Private Sub frmEditLogin_HelpButtonClicked(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles Me.HelpButtonClicked
         Try
             ' The caption-bar help and the footer help button open the same help context.
-            _App.System.ShowHelp(clsEnums.eHelpContext.hcEditLogin, "")
+            _App.System.ShowHelp(clsEnums.eHelpContext.Benutzerverwaltung, "")
         Catch ex As Exception
             _App.AddErrorLog(ex.Message, cErrorSource, cErrorModul, "frmEditLogin_HelpButtonClicked", 0, 0, "", False)
         End Try

@@ -640,7 +640,7 @@ Namespace FFHReport
 
             _GUID_Ort_Childs = New List(Of String)
             Try
-                GUIDs2 = clsGlobalFunctions.FormatGUID(_GUID_Ort, _App.Database.OLEDBConnection, ",", True)
+                GUIDs2 = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.FormatGUID(_GUID_Ort, _App.Database.OLEDBConnection, ",", True)
                 ' When sub-area search is off, the list holds only this site's own GUID, so no
                 ' children are recorded and ChildOrte is 0.
                 If _IsSearchInSubAreas = True Then
@@ -654,7 +654,7 @@ Namespace FFHReport
 
                 ' The site's own GUID is formatted again because GUIDs2 now holds the whole list.
                 ' Comparing against it drops the site itself from its children.
-                GUIDs2 = clsGlobalFunctions.FormatGUID(_GUID_Ort, _App.Database.OLEDBConnection, ",", True)
+                GUIDs2 = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.FormatGUID(_GUID_Ort, _App.Database.OLEDBConnection, ",", True)
                 For Each GUID In GUIDs
                     If Not GUID.Trim() = GUIDs2 Then
                         _GUID_Ort_Childs.Add(GUID)
@@ -687,8 +687,8 @@ Namespace FFHReport
                     For i = 0 To ds.Tables(0).Rows.Count - 1
                         ' The substring test on the accumulated list keeps each GUID once. It also
                         ' ends the walk when the parent links form a cycle.
-                        If GUIDs.Contains(clsGlobalFunctions.FormatGUID(ds.Tables(0).Rows(i)("GUID_Ort").ToString(), _App.Database.OLEDBConnection, ",", True)) = False Then
-                            GUIDs = GUIDs & "," & clsGlobalFunctions.FormatGUID(ds.Tables(0).Rows(i)("GUID_Ort").ToString(), _App.Database.OLEDBConnection, ",", True)
+                        If GUIDs.Contains(NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.FormatGUID(ds.Tables(0).Rows(i)("GUID_Ort").ToString(), _App.Database.OLEDBConnection, ",", True)) = False Then
+                            GUIDs = GUIDs & "," & NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.FormatGUID(ds.Tables(0).Rows(i)("GUID_Ort").ToString(), _App.Database.OLEDBConnection, ",", True)
                             AddChilds = True
                         End If
                     Next

@@ -131,7 +131,7 @@ Friend Class clsFFHOrtsDetails
             DBMS = _App.NetObjects.Access.DBMS(_App.Database.OLEDBConnection)
 
             ' Zunächst wird ein SQL-String für die jeweiligen Datenbanken vorbereitet
-            If DBMS = eDBMS.AccessJet Then
+            If DBMS = eDBMS.eAccess Then
                 ' Jet needs the first join in parentheses when a second join follows; the other
                 ' branch is the same query without them.
                 SQLString = "SELECT tblGeometrieZusatzinfo.ID_Datentyp,tblGeometrieZusatzinfo.Kategorie," & _
@@ -141,7 +141,7 @@ Friend Class clsFFHOrtsDetails
                             "ON tblGeometrieDetails.ID_Zusatzinfo = tblGeometrieZusatzinfo.ID_Zusatzinfo) " & _
                             "LEFT JOIN tblGeometrieReferenzen ON tblGeometrieDetails.ID_Referenz = tblGeometrieReferenzen.ID_Referenz" & _
                             " WHERE (tblGeometrieZusatzinfo.Flag_Visible IN (1,-1) AND NOT tblGeometrieZusatzinfo.Flag_Visible IS NULL AND NOT ID_Datentyp IN (99)) AND " & _
-                            "tblGeometrieDetails.GUID_Ort=" & clsGlobalFunctions.FormatGUID(_GUIDOrt, _App.Database.OLEDBConnection, ",", True)
+                            "tblGeometrieDetails.GUID_Ort=" & NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.FormatGUID(_GUIDOrt, _App.Database.OLEDBConnection, ",", True)
 
             Else
                 SQLString = "SELECT tblGeometrieZusatzinfo.ID_Datentyp,tblGeometrieZusatzinfo.Kategorie," & _
@@ -151,7 +151,7 @@ Friend Class clsFFHOrtsDetails
                             "ON tblGeometrieDetails.ID_Zusatzinfo = tblGeometrieZusatzinfo.ID_Zusatzinfo " & _
                             "LEFT JOIN tblGeometrieReferenzen ON tblGeometrieDetails.ID_Referenz = tblGeometrieReferenzen.ID_Referenz" & _
                             " WHERE (tblGeometrieZusatzinfo.Flag_Visible IN (1,-1) AND NOT tblGeometrieZusatzinfo.Flag_Visible IS NULL AND NOT ID_Datentyp IN (99)) AND " & _
-                            "tblGeometrieDetails.GUID_Ort=" & clsGlobalFunctions.FormatGUID(_GUIDOrt, _App.Database.OLEDBConnection, ",", True)
+                            "tblGeometrieDetails.GUID_Ort=" & NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.FormatGUID(_GUIDOrt, _App.Database.OLEDBConnection, ",", True)
 
             End If
 
@@ -177,25 +177,25 @@ Friend Class clsFFHOrtsDetails
                         With Det
                             ' Only data types 0, 1, 2 and 8 produce entries; rows with any other
                             ' type are dropped.
-                            Select Case clsGlobalFunctions.NZ(DS.Tables(0).Rows(i).Item("ID_Datentyp"), 0)
+                            Select Case NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(DS.Tables(0).Rows(i).Item("ID_Datentyp"), 0)
                                 Case 0 ' Zeichenkette
-                                    .Kategorie = clsGlobalFunctions.NZ(DS.Tables(0).Rows(i).Item("Kategorie"), "").ToString
-                                    .Kriterium_Info = clsGlobalFunctions.NZ(DS.Tables(0).Rows(i).Item("Kriterium_Info"), "").ToString
-                                    .Kriterium = clsGlobalFunctions.NZ(DS.Tables(0).Rows(i).Item("Kriterium"), "").ToString
+                                    .Kategorie = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(DS.Tables(0).Rows(i).Item("Kategorie"), "").ToString
+                                    .Kriterium_Info = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(DS.Tables(0).Rows(i).Item("Kriterium_Info"), "").ToString
+                                    .Kriterium = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(DS.Tables(0).Rows(i).Item("Kriterium"), "").ToString
                                     ' A NULL value becomes "0" here, not an empty string.
-                                    .Wert = clsGlobalFunctions.NZ(DS.Tables(0).Rows(i).Item("Wert"), 0).ToString
+                                    .Wert = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(DS.Tables(0).Rows(i).Item("Wert"), 0).ToString
                                     .ID_Datentyp = 0
 
                                     ' Neuen Datensatz der Collection hinzufügen
                                     _Details.Add(Det)
 
                                 Case 1 ' Liste
-                                    .Kategorie = clsGlobalFunctions.NZ(DS.Tables(0).Rows(i).Item("Kategorie"), "").ToString
-                                    .Kriterium_Info = clsGlobalFunctions.NZ(DS.Tables(0).Rows(i).Item("Kriterium_Info"), "").ToString
-                                    .Kriterium = clsGlobalFunctions.NZ(DS.Tables(0).Rows(i).Item("Kriterium"), "").ToString
+                                    .Kategorie = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(DS.Tables(0).Rows(i).Item("Kategorie"), "").ToString
+                                    .Kriterium_Info = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(DS.Tables(0).Rows(i).Item("Kriterium_Info"), "").ToString
+                                    .Kriterium = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(DS.Tables(0).Rows(i).Item("Kriterium"), "").ToString
                                     ' For list rows the value holds the reference ID, not the
                                     ' referenced text.
-                                    .Wert = clsGlobalFunctions.NZ(DS.Tables(0).Rows(i).Item("ID_Referenz"), 0).ToString
+                                    .Wert = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(DS.Tables(0).Rows(i).Item("ID_Referenz"), 0).ToString
                                     ' List rows are reported with data type 8 although their value
                                     ' is the reference ID.
                                     .ID_Datentyp = 8
@@ -205,14 +205,14 @@ Friend Class clsFFHOrtsDetails
 
                                 Case 2
                                     ' Wert abrufen
-                                    .Kategorie = clsGlobalFunctions.NZ(DS.Tables(0).Rows(i).Item("Kategorie"), "").ToString
-                                    .Kriterium_Info = clsGlobalFunctions.NZ(DS.Tables(0).Rows(i).Item("Kriterium_Info"), "").ToString
-                                    .Kriterium = clsGlobalFunctions.NZ(DS.Tables(0).Rows(i).Item("Kriterium"), "").ToString
+                                    .Kategorie = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(DS.Tables(0).Rows(i).Item("Kategorie"), "").ToString
+                                    .Kriterium_Info = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(DS.Tables(0).Rows(i).Item("Kriterium_Info"), "").ToString
+                                    .Kriterium = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(DS.Tables(0).Rows(i).Item("Kriterium"), "").ToString
                                     .ID_Datentyp = 2
 
                                     ' A NULL reference falls to 2 and the row gets no entry, as
                                     ' does any value other than 0, 1 or -1.
-                                    Select Case clsGlobalFunctions.NZ(DS.Tables(0).Rows(i).Item("ID_Referenz"), 2)
+                                    Select Case NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(DS.Tables(0).Rows(i).Item("ID_Referenz"), 2)
                                         Case 0
                                             .Wert = "nein"
 
@@ -231,12 +231,12 @@ Friend Class clsFFHOrtsDetails
 
                                     End Select
                                 Case 8 ' Wert
-                                    .Kategorie = clsGlobalFunctions.NZ(DS.Tables(0).Rows(i).Item("Kategorie"), "").ToString
-                                    .Kriterium_Info = clsGlobalFunctions.NZ(DS.Tables(0).Rows(i).Item("Kriterium_Info"), "").ToString
-                                    .Kriterium = clsGlobalFunctions.NZ(DS.Tables(0).Rows(i).Item("Kriterium"), "").ToString
+                                    .Kategorie = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(DS.Tables(0).Rows(i).Item("Kategorie"), "").ToString
+                                    .Kriterium_Info = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(DS.Tables(0).Rows(i).Item("Kriterium_Info"), "").ToString
+                                    .Kriterium = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(DS.Tables(0).Rows(i).Item("Kriterium"), "").ToString
                                     ' For type 8 the value is the text of the joined reference,
                                     ' and an unmatched reference gives an empty string.
-                                    .Wert = clsGlobalFunctions.NZ(DS.Tables(0).Rows(i).Item("Wert_Referenz"), "").ToString
+                                    .Wert = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(DS.Tables(0).Rows(i).Item("Wert_Referenz"), "").ToString
                                     .ID_Datentyp = 8
 
                                     ' Neuen Datensatz der Collection hinzufügen

@@ -61,7 +61,7 @@ Partial Class Anzahl
         txtAnzahlMax.Name = "txtAnzahlMax"
         txtAnzahlMax.Size = New Size(102, 21)
         txtAnzahlMax.TabIndex = 1
-        txtAnzahlMax.Type = Standard.Controls.DevEx.Eingabe.eType.Filter_bei_Eingabe
+        txtAnzahlMax.Type = Standard.Controls.DevEx.Eingabe.eType.Textbox
         txtAnzahlMax.Value = ""
         ' 
         ' txtAnzahlMin
@@ -74,7 +74,7 @@ Partial Class Anzahl
         txtAnzahlMin.Name = "txtAnzahlMin"
         txtAnzahlMin.Size = New Size(102, 21)
         txtAnzahlMin.TabIndex = 0
-        txtAnzahlMin.Type = Standard.Controls.DevEx.Eingabe.eType.Filter_bei_Eingabe
+        txtAnzahlMin.Type = Standard.Controls.DevEx.Eingabe.eType.Textbox
         txtAnzahlMin.Value = ""
         ' 
         ' Root

@@ -20,7 +20,7 @@ Public Class Anzahl : Inherits Standard.Controls.DevEx.ctlBase
     Public Event ValueChanged(ByVal Sender As Object)
     Public Event ShowInputAnzahl()
 
-    Dim _ID_GenauigkeitAnzahl As eGenauigkeit_Anzahl = eGenauigkeit_Anzahl.Default_
+    Dim _ID_GenauigkeitAnzahl As eGenauigkeit_Anzahl = eGenauigkeit_Anzahl.Keine_Angaben
     Public Property ID_GenauigkeitAnzahl() As eGenauigkeit_Anzahl
         Get
             Return _ID_GenauigkeitAnzahl
@@ -133,7 +133,7 @@ Public Class Anzahl : Inherits Standard.Controls.DevEx.ctlBase
             ' Anzahl_des_Vorkommens shows the "bis" range. Every other precision shows a single
             ' count with the quick-entry button. Hiding the max field does not clear its value.
             Select Case _ID_GenauigkeitAnzahl
-                Case eGenauigkeit_Anzahl.Anzahl_des_Vorkommens
+                Case eGenauigkeit_Anzahl.Bereich
                     txtAnzahlMin.IsButtonVisible = False
                     itemAnzahlMax.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Always
                 Case Else

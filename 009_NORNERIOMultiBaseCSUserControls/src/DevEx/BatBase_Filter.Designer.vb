@@ -98,7 +98,7 @@ Partial Class BatBase_Filter
         Me.cboBeobachter.SearchInText = True
         Me.cboBeobachter.Size = New System.Drawing.Size(204, 22)
         Me.cboBeobachter.TabIndex = 2
-        Me.cboBeobachter.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.List
+        Me.cboBeobachter.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDownList
         '
         'cboOrt
         '
@@ -110,7 +110,7 @@ Partial Class BatBase_Filter
         Me.cboOrt.SearchInText = True
         Me.cboOrt.Size = New System.Drawing.Size(204, 22)
         Me.cboOrt.TabIndex = 3
-        Me.cboOrt.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.List
+        Me.cboOrt.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDownList
         '
         'cboArt
         '
@@ -122,7 +122,7 @@ Partial Class BatBase_Filter
         Me.cboArt.SearchInText = True
         Me.cboArt.Size = New System.Drawing.Size(204, 22)
         Me.cboArt.TabIndex = 4
-        Me.cboArt.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.List
+        Me.cboArt.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDownList
         '
         'Root
         '

@@ -221,7 +221,7 @@ Public Class BatBase_Filter
             End If
 
             With cboBeobachter
-                .Type = Standard.Controls.DevEx.FilterTextBox.eType.List
+                .Type = Standard.Controls.DevEx.FilterTextBox.eType.DropDownList
                 .OwnerForm = Me.ParentForm
                 ' The module number is passed as the add-in type to the data table query.
                 .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Beobachter, True, 0, CType(cID_Modul, BaseClasses.clsEnums.eAddInType), "", ""),
@@ -240,7 +240,7 @@ Public Class BatBase_Filter
                 Value = _Filter_GUID_Ort
             End If
             With cboOrt
-                .Type = Standard.Controls.DevEx.FilterTextBox.eType.List
+                .Type = Standard.Controls.DevEx.FilterTextBox.eType.DropDownList
                 .OwnerForm = Me.ParentForm
                 .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Orte, True, 0, CType(cID_Modul, BaseClasses.clsEnums.eAddInType), "", ""),
                                 _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Orte),
@@ -256,7 +256,7 @@ Public Class BatBase_Filter
 
 
             With cboArt
-                .Type = Standard.Controls.DevEx.FilterTextBox.eType.List
+                .Type = Standard.Controls.DevEx.FilterTextBox.eType.DropDownList
                 .OwnerForm = Me.ParentForm
                 .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Art, True, 0, CType(cID_Modul, BaseClasses.clsEnums.eAddInType), "", ""),
                                 _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Art),

@@ -130,7 +130,7 @@ Partial Class Beobachtung_Allgemein
         Me.txtMonat.IsButtonVisible = False
         Me.txtMonat.Name = "txtMonat"
         Me.txtMonat.TabIndex = 1
-        Me.txtMonat.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+        Me.txtMonat.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'txtBeobachter
         '
@@ -139,7 +139,7 @@ Partial Class Beobachtung_Allgemein
         Me.txtBeobachter.ButtonToolTip = "Beobachter suchen..."
         Me.txtBeobachter.Name = "txtBeobachter"
         Me.txtBeobachter.TabIndex = 3
-        Me.txtBeobachter.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Combo
+        Me.txtBeobachter.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtBestimmer
         '
@@ -148,7 +148,7 @@ Partial Class Beobachtung_Allgemein
         Me.txtBestimmer.ButtonToolTip = "Bestimmer suchen..."
         Me.txtBestimmer.Name = "txtBestimmer"
         Me.txtBestimmer.TabIndex = 4
-        Me.txtBestimmer.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Combo
+        Me.txtBestimmer.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtQuelle
         '
@@ -158,7 +158,7 @@ Partial Class Beobachtung_Allgemein
         Me.txtQuelle.MaxLength = 255
         Me.txtQuelle.Name = "txtQuelle"
         Me.txtQuelle.TabIndex = 6
-        Me.txtQuelle.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Text
+        Me.txtQuelle.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtSammlung
         '
@@ -167,7 +167,7 @@ Partial Class Beobachtung_Allgemein
         Me.txtSammlung.ButtonToolTip = "Sammlung suchen..."
         Me.txtSammlung.Name = "txtSammlung"
         Me.txtSammlung.TabIndex = 7
-        Me.txtSammlung.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Combo
+        Me.txtSammlung.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtHerkunft
         '
@@ -176,7 +176,7 @@ Partial Class Beobachtung_Allgemein
         Me.txtHerkunft.ButtonToolTip = "Herkunft suchen..."
         Me.txtHerkunft.Name = "txtHerkunft"
         Me.txtHerkunft.TabIndex = 8
-        Me.txtHerkunft.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Combo
+        Me.txtHerkunft.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtSyncronisation
         '
@@ -185,7 +185,7 @@ Partial Class Beobachtung_Allgemein
         Me.txtSyncronisation.ButtonToolTip = "Synchronisation suchen..."
         Me.txtSyncronisation.Name = "txtSyncronisation"
         Me.txtSyncronisation.TabIndex = 9
-        Me.txtSyncronisation.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Combo
+        Me.txtSyncronisation.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtHerausgabe
         '
@@ -194,7 +194,7 @@ Partial Class Beobachtung_Allgemein
         Me.txtHerausgabe.ButtonToolTip = "Herausgabegenauigkeit suchen..."
         Me.txtHerausgabe.Name = "txtHerausgabe"
         Me.txtHerausgabe.TabIndex = 10
-        Me.txtHerausgabe.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Combo
+        Me.txtHerausgabe.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtVerwendung
         '
@@ -203,7 +203,7 @@ Partial Class Beobachtung_Allgemein
         Me.txtVerwendung.ButtonToolTip = "Verwendung suchen..."
         Me.txtVerwendung.Name = "txtVerwendung"
         Me.txtVerwendung.TabIndex = 11
-        Me.txtVerwendung.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Combo
+        Me.txtVerwendung.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtWeitereBeobachter
         '
@@ -214,7 +214,7 @@ Partial Class Beobachtung_Allgemein
         Me.txtWeitereBeobachter.MaxLength = 255
         Me.txtWeitereBeobachter.Name = "txtWeitereBeobachter"
         Me.txtWeitereBeobachter.TabIndex = 5
-        Me.txtWeitereBeobachter.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+        Me.txtWeitereBeobachter.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'txtDatumsgenauigkeit
         '
@@ -223,7 +223,7 @@ Partial Class Beobachtung_Allgemein
         Me.txtDatumsgenauigkeit.ButtonToolTip = "Datumsgenauigkeit suchen..."
         Me.txtDatumsgenauigkeit.Name = "txtDatumsgenauigkeit"
         Me.txtDatumsgenauigkeit.TabIndex = 2
-        Me.txtDatumsgenauigkeit.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Combo
+        Me.txtDatumsgenauigkeit.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtLiteratur
         '
@@ -235,7 +235,7 @@ Partial Class Beobachtung_Allgemein
         Me.txtLiteratur.IsSorted = False
         Me.txtLiteratur.Name = "txtLiteratur"
         Me.txtLiteratur.TabIndex = 12
-        Me.txtLiteratur.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+        Me.txtLiteratur.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'Root
         '

@@ -200,9 +200,9 @@ Public Class Beobachtung_Allgemein
         oSuchfelder.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Personen))
 
         With txtBeobachter
-          .Type = FilterTextBox.eType.Combo
+          .Type = FilterTextBox.eType.DropDown
           .OwnerForm = Me.ParentForm
-          .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Personen, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Undefined, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Personen), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Personen), oSuchfelder)
+          .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Personen, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Personen), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Personen), oSuchfelder)
         End With
 
       Else
@@ -237,9 +237,9 @@ Public Class Beobachtung_Allgemein
         oSuchfelder.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Personen))
 
         With txtBestimmer
-          .Type = FilterTextBox.eType.Combo
+          .Type = FilterTextBox.eType.DropDown
           .OwnerForm = Me.ParentForm
-          .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Personen, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Undefined, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Personen), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Personen), oSuchfelder)
+          .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Personen, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Personen), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Personen), oSuchfelder)
         End With
 
       Else
@@ -272,9 +272,9 @@ Public Class Beobachtung_Allgemein
         oSuchfelder.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.ComboGenauigkeitDatum))
 
         With txtDatumsgenauigkeit
-          .Type = FilterTextBox.eType.Combo
+          .Type = FilterTextBox.eType.DropDown
           .OwnerForm = Me.ParentForm
-          .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.ComboGenauigkeitDatum, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Undefined, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.ComboGenauigkeitDatum), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.ComboGenauigkeitDatum), oSuchfelder)
+          .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.ComboGenauigkeitDatum, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.ComboGenauigkeitDatum), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.ComboGenauigkeitDatum), oSuchfelder)
         End With
 
       Else
@@ -304,9 +304,9 @@ Public Class Beobachtung_Allgemein
         oSuchfelder.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Sammlungen))
 
         With txtSammlung
-          .Type = FilterTextBox.eType.Combo
+          .Type = FilterTextBox.eType.DropDown
           .OwnerForm = Me.ParentForm
-          .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Sammlungen, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Undefined, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Sammlungen), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Sammlungen), oSuchfelder)
+          .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Sammlungen, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Sammlungen), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Sammlungen), oSuchfelder)
         End With
 
       Else
@@ -362,9 +362,9 @@ Public Class Beobachtung_Allgemein
         oSuchfelder.Clear()
         oSuchfelder.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Herkunft))
         With txtHerkunft
-          .Type = FilterTextBox.eType.Combo
+          .Type = FilterTextBox.eType.DropDown
           .OwnerForm = Me.ParentForm
-          .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Herkunft, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Undefined, sFilterHerkunft, ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Herkunft), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Herkunft), oSuchfelder)
+          .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Herkunft, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, sFilterHerkunft, ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Herkunft), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Herkunft), oSuchfelder)
         End With
 
       Else
@@ -393,9 +393,9 @@ Public Class Beobachtung_Allgemein
         oSuchfelder.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Quellen))
 
         With txtQuelle
-          .Type = FilterTextBox.eType.Text
+          .Type = FilterTextBox.eType.DropDown
           .OwnerForm = Me.ParentForm
-          .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Quellen, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Undefined, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Quellen), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Quellen), oSuchfelder)
+          .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Quellen, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Quellen), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Quellen), oSuchfelder)
         End With
 
       Else
@@ -424,9 +424,9 @@ Public Class Beobachtung_Allgemein
         oSuchfelder.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.ComboSyncronisation))
 
         With txtSyncronisation
-          .Type = FilterTextBox.eType.Combo
+          .Type = FilterTextBox.eType.DropDown
           .OwnerForm = Me.ParentForm
-          .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.ComboSyncronisation, False, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Undefined, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.ComboSyncronisation), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.ComboSyncronisation), oSuchfelder)
+          .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.ComboSyncronisation, False, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.ComboSyncronisation), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.ComboSyncronisation), oSuchfelder)
         End With
       End If
       If txtSyncronisation.MustRefresh Then txtSyncronisation.Refresh()
@@ -442,9 +442,9 @@ Public Class Beobachtung_Allgemein
         oSuchfelder.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Genauigkeit))
 
         With txtHerausgabe
-          .Type = FilterTextBox.eType.Combo
+          .Type = FilterTextBox.eType.DropDown
           .OwnerForm = Me.ParentForm
-          .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Genauigkeit, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Undefined, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Genauigkeit), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Genauigkeit), oSuchfelder)
+          .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Genauigkeit, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Genauigkeit), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Genauigkeit), oSuchfelder)
         End With
 
       Else
@@ -470,9 +470,9 @@ Public Class Beobachtung_Allgemein
         oSuchfelder.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Verwendung))
 
         With txtVerwendung
-          .Type = FilterTextBox.eType.Combo
+          .Type = FilterTextBox.eType.DropDown
           .OwnerForm = Me.ParentForm
-          .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Verwendung, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Undefined, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Verwendung), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Verwendung), oSuchfelder)
+          .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Verwendung, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Verwendung), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Verwendung), oSuchfelder)
         End With
 
       Else

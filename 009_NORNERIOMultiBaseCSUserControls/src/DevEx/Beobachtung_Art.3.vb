@@ -78,7 +78,7 @@ Namespace DevEx
                     ' only entry of the except list.
                     sExceptCaptions.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Nachweistyp))
                     With txtNachweistyp
-                        .Type = FilterTextBox.eType.Combo
+                        .Type = FilterTextBox.eType.DropDown
                         .OwnerForm = ParentForm
                         .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Nachweistyp, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Nachweistyp), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Nachweistyp), sExceptCaptions)
                     End With
@@ -122,7 +122,7 @@ Namespace DevEx
                     sExceptCaptions.Clear()
                     sExceptCaptions.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Alter))
                     With txtAlter
-                        .Type = FilterTextBox.eType.Combo
+                        .Type = FilterTextBox.eType.DropDown
                         .OwnerForm = ParentForm
                         ' Unlike the other category lists, StdDataTable receives ID_AddIn here as
                         ' well, which matches the combined key in Tag.
@@ -163,7 +163,7 @@ Namespace DevEx
                     sExceptCaptions.Clear()
                     sExceptCaptions.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Verhalten))
                     With txtVerhalten
-                        .Type = FilterTextBox.eType.Combo
+                        .Type = FilterTextBox.eType.DropDown
                         .OwnerForm = ParentForm
                         .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Verhalten, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Verhalten), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Verhalten), sExceptCaptions)
                     End With
@@ -193,7 +193,7 @@ Namespace DevEx
                     sExceptCaptions.Clear()
                     sExceptCaptions.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Nachweisqualitaet))
                     With txtQualitaet
-                        .Type = FilterTextBox.eType.Combo
+                        .Type = FilterTextBox.eType.DropDown
                         .OwnerForm = ParentForm
                         .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Nachweisqualitaet, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Nachweisqualitaet), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Nachweisqualitaet), sExceptCaptions)
                     End With
@@ -223,7 +223,7 @@ Namespace DevEx
                     sExceptCaptions.Clear()
                     sExceptCaptions.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Reproduktion))
                     With txtReproduktion
-                        .Type = FilterTextBox.eType.Combo
+                        .Type = FilterTextBox.eType.DropDown
                         .OwnerForm = ParentForm
                         .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Reproduktion, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Reproduktion), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Reproduktion), sExceptCaptions)
                     End With
@@ -249,7 +249,7 @@ Namespace DevEx
                     sExceptCaptions.Clear()
                     sExceptCaptions.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Substrat))
                     With txtSubstrat
-                        .Type = FilterTextBox.eType.Combo
+                        .Type = FilterTextBox.eType.DropDown
                         .OwnerForm = ParentForm
                         .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Substrat, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Substrat), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Substrat), sExceptCaptions)
                     End With
@@ -274,7 +274,7 @@ Namespace DevEx
                     sExceptCaptions.Clear()
                     sExceptCaptions.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Substratzustand))
                     With txtSubstratzustand
-                        .Type = FilterTextBox.eType.Combo
+                        .Type = FilterTextBox.eType.DropDown
                         .OwnerForm = ParentForm
                         .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Substratzustand, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Substratzustand), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Substratzustand), sExceptCaptions)
                     End With
@@ -299,7 +299,7 @@ Namespace DevEx
                     sExceptCaptions.Clear()
                     sExceptCaptions.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Deckungsgrad))
                     With txtDeckungsgrad
-                        .Type = FilterTextBox.eType.Combo
+                        .Type = FilterTextBox.eType.DropDown
                         .OwnerForm = ParentForm
                         .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Deckungsgrad, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Deckungsgrad), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Deckungsgrad), sExceptCaptions)
                     End With
@@ -325,7 +325,7 @@ Namespace DevEx
                     sExceptCaptions.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Traegerbaum))
                     With txtTraegerbaum
 
-                        .Type = FilterTextBox.eType.Combo
+                        .Type = FilterTextBox.eType.DropDown
                         .OwnerForm = ParentForm
                         .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Traegerbaum, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Traegerbaum), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Traegerbaum), sExceptCaptions)
                     End With
@@ -349,7 +349,7 @@ Namespace DevEx
                     sExceptCaptions.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Quartier))
                     With txtQuartier
 
-                        .Type = FilterTextBox.eType.Combo
+                        .Type = FilterTextBox.eType.DropDown
                         .OwnerForm = ParentForm
                         .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Quartier, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Quartier), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Quartier), sExceptCaptions)
                     End With
@@ -380,7 +380,7 @@ Namespace DevEx
                     sExceptCaptions.Clear()
                     sExceptCaptions.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Genauigkeitsanzahl))
                     With txtGenauigkeitAnzahl
-                        .Type = FilterTextBox.eType.Combo
+                        .Type = FilterTextBox.eType.DropDown
                         .OwnerForm = ParentForm
                         ' No category is passed, so every category shares this list. That is why
                         ' the field needs no Tag check.
@@ -412,7 +412,7 @@ Namespace DevEx
                     sExceptCaptions.Clear()
                     sExceptCaptions.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Einheit))
                     With txtEinheit
-                        .Type = FilterTextBox.eType.Combo
+                        .Type = FilterTextBox.eType.DropDown
                         .OwnerForm = ParentForm
                         .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Einheit, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Einheit), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Einheit), sExceptCaptions)
                     End With
@@ -443,7 +443,7 @@ Namespace DevEx
                     sExceptCaptions.Clear()
                     sExceptCaptions.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Nachweissicherheit))
                     With txtNachweissicherheit
-                        .Type = FilterTextBox.eType.Combo
+                        .Type = FilterTextBox.eType.DropDown
                         .OwnerForm = ParentForm
                         ' StdDataTable is called without a category, so the certainty entries are
                         ' the same for every observation.

@@ -113,7 +113,7 @@ Partial Public Class Beobachtung_Art
                 print.Add(sDisplayMember)
 
                 With txtArt
-                    .Type = FilterTextBox.eType.Discret
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eDatasetsTyp, True, CInt(_Beobachtung.ID_Kategorie), eAddInType.tblUndef, sb.ToString, ""), sDisplayMember, _App.NetObjects.ComboBoxDatasets.ValueMember(eDatasetsTyp), print)
                 End With
@@ -171,7 +171,7 @@ Partial Public Class Beobachtung_Art
             With txtArtExtended
                 ' The placeholder field accepts free text of up to 255 characters, not only list
                 ' entries.
-                .Type = FilterTextBox.eType.Free
+                .Type = FilterTextBox.eType.DropDown
                 .OwnerForm = Me.ParentForm
                 .MaxLength = 255
                 .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.tblDummyArten, True, CInt(_Beobachtung.ID_Kategorie), eAddInType.tblUndef, "", ""),
@@ -222,7 +222,7 @@ Partial Public Class Beobachtung_Art
                     print.Add(sDisplayMember)
 
                     With txtArtExtended
-                        .Type = FilterTextBox.eType.Discret
+                        .Type = FilterTextBox.eType.DropDownList
                         .OwnerForm = Me.ParentForm
                         .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(_App.NetObjects.ComboBoxDatasets.GetArtenComboDatasetTyp(_Beobachtung.ID_Kategorie), True, CInt(_Beobachtung.ID_Kategorie), eAddInType.tblUndef, "ID_Art < 9999990", ""), sDisplayMember, _App.NetObjects.ComboBoxDatasets.ValueMember(_App.NetObjects.ComboBoxDatasets.GetArtenComboDatasetTyp(_Beobachtung.ID_Kategorie)), print)
                     End With

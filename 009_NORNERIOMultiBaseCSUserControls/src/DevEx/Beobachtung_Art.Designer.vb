@@ -116,7 +116,7 @@ Partial Class Beobachtung_Art
         txtArt.ButtonToolTip = "Art suchen..."
         txtArt.Name = "txtArt"
         txtArt.TabIndex = 0
-        txtArt.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Art
+        txtArt.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         ' 
         ' txtArtExtended
         ' 
@@ -124,7 +124,7 @@ Partial Class Beobachtung_Art
         txtArtExtended.AccessibleName = "Art (Zusatz)"
         txtArtExtended.Name = "txtArtExtended"
         txtArtExtended.TabIndex = 1
-        txtArtExtended.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Dummy
+        txtArtExtended.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         ' 
         ' txtNachweistyp
         ' 
@@ -133,7 +133,7 @@ Partial Class Beobachtung_Art
         txtNachweistyp.ButtonToolTip = "Nachweistyp suchen..."
         txtNachweistyp.Name = "txtNachweistyp"
         txtNachweistyp.TabIndex = 2
-        txtNachweistyp.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Art
+        txtNachweistyp.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         ' 
         ' txtAlter
         ' 
@@ -142,7 +142,7 @@ Partial Class Beobachtung_Art
         txtAlter.ButtonToolTip = "Alter suchen..."
         txtAlter.Name = "txtAlter"
         txtAlter.TabIndex = 3
-        txtAlter.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Art
+        txtAlter.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         ' 
         ' txtVerhalten
         ' 
@@ -151,7 +151,7 @@ Partial Class Beobachtung_Art
         txtVerhalten.ButtonToolTip = "Verhalten suchen..."
         txtVerhalten.Name = "txtVerhalten"
         txtVerhalten.TabIndex = 4
-        txtVerhalten.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Art
+        txtVerhalten.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         ' 
         ' txtQualitaet
         ' 
@@ -160,7 +160,7 @@ Partial Class Beobachtung_Art
         txtQualitaet.ButtonToolTip = "Qualität suchen..."
         txtQualitaet.Name = "txtQualitaet"
         txtQualitaet.TabIndex = 5
-        txtQualitaet.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Art
+        txtQualitaet.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         ' 
         ' txtReproduktion
         ' 
@@ -169,7 +169,7 @@ Partial Class Beobachtung_Art
         txtReproduktion.ButtonToolTip = "Reproduktion suchen..."
         txtReproduktion.Name = "txtReproduktion"
         txtReproduktion.TabIndex = 6
-        txtReproduktion.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Art
+        txtReproduktion.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         ' 
         ' txtQuartier
         ' 
@@ -178,7 +178,7 @@ Partial Class Beobachtung_Art
         txtQuartier.ButtonToolTip = "Quartiertyp suchen..."
         txtQuartier.Name = "txtQuartier"
         txtQuartier.TabIndex = 7
-        txtQuartier.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Art
+        txtQuartier.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         ' 
         ' txtAllochthonie
         ' 
@@ -186,7 +186,7 @@ Partial Class Beobachtung_Art
         txtAllochthonie.AccessibleName = "Allochthonie"
         txtAllochthonie.Location = New System.Drawing.Point(0, 0)
         txtAllochthonie.Name = "txtAllochthonie"
-        txtAllochthonie.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Liste
+        txtAllochthonie.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
         txtAllochthonie.Size = New System.Drawing.Size(200, 20)
         txtAllochthonie.TabIndex = 8
         ' 
@@ -197,7 +197,7 @@ Partial Class Beobachtung_Art
         txtSubstrat.ButtonToolTip = "Substrat suchen..."
         txtSubstrat.Name = "txtSubstrat"
         txtSubstrat.TabIndex = 9
-        txtSubstrat.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Art
+        txtSubstrat.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         ' 
         ' txtSubstratzustand
         ' 
@@ -206,7 +206,7 @@ Partial Class Beobachtung_Art
         txtSubstratzustand.ButtonToolTip = "Substratzustand suchen..."
         txtSubstratzustand.Name = "txtSubstratzustand"
         txtSubstratzustand.TabIndex = 10
-        txtSubstratzustand.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Art
+        txtSubstratzustand.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         ' 
         ' txtTraegerbaum
         ' 
@@ -215,7 +215,7 @@ Partial Class Beobachtung_Art
         txtTraegerbaum.ButtonToolTip = "Trägerbaum suchen..."
         txtTraegerbaum.Name = "txtTraegerbaum"
         txtTraegerbaum.TabIndex = 11
-        txtTraegerbaum.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Art
+        txtTraegerbaum.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         ' 
         ' txtDeckungsgrad
         ' 
@@ -224,7 +224,7 @@ Partial Class Beobachtung_Art
         txtDeckungsgrad.ButtonToolTip = "Deckungsgrad suchen..."
         txtDeckungsgrad.Name = "txtDeckungsgrad"
         txtDeckungsgrad.TabIndex = 12
-        txtDeckungsgrad.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Art
+        txtDeckungsgrad.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         ' 
         ' txtGenauigkeitAnzahl
         ' 
@@ -233,7 +233,7 @@ Partial Class Beobachtung_Art
         txtGenauigkeitAnzahl.ButtonToolTip = "Genauigkeit suchen..."
         txtGenauigkeitAnzahl.Name = "txtGenauigkeitAnzahl"
         txtGenauigkeitAnzahl.TabIndex = 13
-        txtGenauigkeitAnzahl.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Art
+        txtGenauigkeitAnzahl.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         ' 
         ' Anzahl
         ' 
@@ -251,7 +251,7 @@ Partial Class Beobachtung_Art
         txtEinheit.ButtonToolTip = "Einheit suchen..."
         txtEinheit.Name = "txtEinheit"
         txtEinheit.TabIndex = 15
-        txtEinheit.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Art
+        txtEinheit.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         ' 
         ' txtNachweissicherheit
         ' 
@@ -260,7 +260,7 @@ Partial Class Beobachtung_Art
         txtNachweissicherheit.ButtonToolTip = "Nachweissicherheit suchen..."
         txtNachweissicherheit.Name = "txtNachweissicherheit"
         txtNachweissicherheit.TabIndex = 16
-        txtNachweissicherheit.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Art
+        txtNachweissicherheit.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         ' 
         ' txtAnzahlMaennlich
         ' 
@@ -270,7 +270,7 @@ Partial Class Beobachtung_Art
         txtAnzahlMaennlich.IsButtonVisible = False
         txtAnzahlMaennlich.Name = "txtAnzahlMaennlich"
         txtAnzahlMaennlich.TabIndex = 17
-        txtAnzahlMaennlich.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Ganzzahl
+        txtAnzahlMaennlich.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         ' 
         ' txtAnzahlWeiblich
         ' 
@@ -280,7 +280,7 @@ Partial Class Beobachtung_Art
         txtAnzahlWeiblich.IsButtonVisible = False
         txtAnzahlWeiblich.Name = "txtAnzahlWeiblich"
         txtAnzahlWeiblich.TabIndex = 18
-        txtAnzahlWeiblich.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Ganzzahl
+        txtAnzahlWeiblich.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         ' 
         ' txtDetails
         ' 
@@ -290,7 +290,7 @@ Partial Class Beobachtung_Art
         txtDetails.MaxLength = 255
         txtDetails.Name = "txtDetails"
         txtDetails.TabIndex = 19
-        txtDetails.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Ganzzahl
+        txtDetails.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         ' 
         ' Root
         ' 

@@ -98,7 +98,7 @@ Partial Class Beobachtung_Ort
         Me.txtOrtsbezeichnung.MaxLength = 255
         Me.txtOrtsbezeichnung.Name = "txtOrtsbezeichnung"
         Me.txtOrtsbezeichnung.TabIndex = 0
-        Me.txtOrtsbezeichnung.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Typ_254
+        Me.txtOrtsbezeichnung.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'txtSynonymeNummer
         '
@@ -108,7 +108,7 @@ Partial Class Beobachtung_Ort
         Me.txtSynonymeNummer.IsReadOnly = True
         Me.txtSynonymeNummer.Name = "txtSynonymeNummer"
         Me.txtSynonymeNummer.TabIndex = 1
-        Me.txtSynonymeNummer.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Typ_254
+        Me.txtSynonymeNummer.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'txtMTB
         '
@@ -118,7 +118,7 @@ Partial Class Beobachtung_Ort
         Me.txtMTB.IsReadOnly = True
         Me.txtMTB.Name = "txtMTB"
         Me.txtMTB.TabIndex = 2
-        Me.txtMTB.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Typ_254
+        Me.txtMTB.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'txtX
         '
@@ -128,7 +128,7 @@ Partial Class Beobachtung_Ort
         Me.txtX.IsReadOnly = True
         Me.txtX.Name = "txtX"
         Me.txtX.TabIndex = 3
-        Me.txtX.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Typ_254
+        Me.txtX.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'txtLAEA
         '
@@ -138,7 +138,7 @@ Partial Class Beobachtung_Ort
         Me.txtLAEA.IsReadOnly = True
         Me.txtLAEA.Name = "txtLAEA"
         Me.txtLAEA.TabIndex = 4
-        Me.txtLAEA.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Typ_254
+        Me.txtLAEA.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'txtY
         '
@@ -148,7 +148,7 @@ Partial Class Beobachtung_Ort
         Me.txtY.IsReadOnly = True
         Me.txtY.Name = "txtY"
         Me.txtY.TabIndex = 5
-        Me.txtY.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Typ_254
+        Me.txtY.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'txtToleranz
         '
@@ -157,7 +157,7 @@ Partial Class Beobachtung_Ort
         Me.txtToleranz.ButtonToolTip = "Toleranz suchen..."
         Me.txtToleranz.Name = "txtToleranz"
         Me.txtToleranz.TabIndex = 6
-        Me.txtToleranz.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Typ_Kombination
+        Me.txtToleranz.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtRegion
         '
@@ -167,7 +167,7 @@ Partial Class Beobachtung_Ort
         Me.txtRegion.MaxLength = 255
         Me.txtRegion.Name = "txtRegion"
         Me.txtRegion.TabIndex = 7
-        Me.txtRegion.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Typ_254
+        Me.txtRegion.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtShapeInfo
         '
@@ -177,7 +177,7 @@ Partial Class Beobachtung_Ort
         Me.txtShapeInfo.IsReadOnly = True
         Me.txtShapeInfo.Name = "txtShapeInfo"
         Me.txtShapeInfo.TabIndex = 8
-        Me.txtShapeInfo.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Typ_254
+        Me.txtShapeInfo.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'txtHoehe
         '
@@ -189,7 +189,7 @@ Partial Class Beobachtung_Ort
         Me.txtHoehe.IsButtonVisible = True
         Me.txtHoehe.Name = "txtHoehe"
         Me.txtHoehe.TabIndex = 9
-        Me.txtHoehe.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Typ_254
+        Me.txtHoehe.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'txtBiotop
         '
@@ -198,7 +198,7 @@ Partial Class Beobachtung_Ort
         Me.txtBiotop.ButtonToolTip = "Biotop suchen..."
         Me.txtBiotop.Name = "txtBiotop"
         Me.txtBiotop.TabIndex = 10
-        Me.txtBiotop.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Typ_Kombination
+        Me.txtBiotop.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'Root
         '

@@ -221,7 +221,7 @@ Public Class Beobachtung_Ort
                 Compare.Clear()
                 Compare.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.CtlToleranz))
                 With txtToleranz
-                    .Type = FilterTextBox.eType.Typ_Kombination
+                    .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.CtlToleranz, True, _Beobachtung.ID_Kategorie, 0, "", ""),
                                   _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.CtlToleranz),
@@ -251,7 +251,7 @@ Public Class Beobachtung_Ort
                 Compare.Clear()
                 Compare.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.CtlRegion))
                 With txtRegion
-                    .Type = FilterTextBox.eType.Typ_254
+                    .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.CtlRegion, True, _Beobachtung.ID_Kategorie, 0, "", ""),
                                   _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.CtlRegion),
@@ -282,7 +282,7 @@ Public Class Beobachtung_Ort
                 Compare.Clear()
                 Compare.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.CtlBiotop))
                 With txtBiotop
-                    .Type = FilterTextBox.eType.Typ_Kombination
+                    .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.CtlBiotop, True, _Beobachtung.ID_Kategorie, 0, "", ""),
                                   _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.CtlBiotop),

@@ -92,8 +92,8 @@ Partial Public Class Beobachtungen_List
                 ' wrapped in UPPER. All other systems get plain LIKE and the SQL Server style
                 ' CONVERT for the date.
                 Select Case _App.Database.DBMS
-                    Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.ORACLE,
-                        NORNERIO.Standard.BaseClasses.Enums.eDBMS.POSTGRESQL
+                    Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle,
+                        NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                         .SyntaxItems.AddItem("Art_Deutsch", "UPPER(Art_Deutsch) LIKE UPPER('Biber')", True)
                         .SyntaxItems.AddItem("Art_Wissenschaftlich", "UPPER(Art_Wissenschaftlich) LIKE UPPER('Castor fiber')", True)
                         .SyntaxItems.AddItem("Art_Wissenschaftlich (gültig)", "UPPER(TabArtenParent.Art_wissenschaftlich) LIKE UPPER('Castor fiber')", True)
@@ -132,8 +132,8 @@ Partial Public Class Beobachtungen_List
                         ' PostgreSQL, plain LIKE otherwise. Keep the two branches in step when an
                         ' entry is added or changed.
                         Select Case _App.Database.DBMS
-                            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.ORACLE,
-                                NORNERIO.Standard.BaseClasses.Enums.eDBMS.POSTGRESQL
+                            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle,
+                                NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                                 .SyntaxItems.AddItem("Aktenzeichen", "UPPER(tblDatenZusatz.Aktenzeichen) LIKE UPPER('B 132')", True)
                                 .SyntaxItems.AddItem("Alter", "tblDaten.ID_Alter IN (SELECT ID_Alter FROM tblAlter WHERE UPPER(Altersdefinition) LIKE UPPER('adultus'))", True)
                                 .SyntaxItems.AddItem("Benachrichtigt", "tblDatenZusatz.Flag_Benachrichtigt = 1", True)

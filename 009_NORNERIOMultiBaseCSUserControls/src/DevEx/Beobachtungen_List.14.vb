@@ -205,11 +205,11 @@ Namespace DevEx
                 '13.11.2024
                 'Einzelfall-Fehlerquelle Oracle-DBMS ausfindig machen
                 Select Case _App.Database.DBMS
-                    Case eDBMS.EsriFileGDB
-                    Case eDBMS.PostgreSQL
-                    Case eDBMS.Oracle
+                    Case eDBMS.eUnbekannt
+                    Case eDBMS.ePostGreSQL
+                    Case eDBMS.eOracle
                         wResult = _App.NetObjects.Access.TranslateOracleError(wResult)
-                    Case eDBMS.Undefiniert
+                    Case eDBMS.eUnbekannt
                     Case Else
                 End Select
 
@@ -459,13 +459,13 @@ Namespace DevEx
             Dim result As DataSet
             ' Each dialect caps the sample at 1000 rows. ROWNUM < 1001 yields rows 1 to 1000.
             Select Case _App.Database.DBMS
-                Case eDBMS.Access
+                Case eDBMS.eAccess
                     result = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT TOP 1000 * FROM " & TableName, _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
-                Case eDBMS.SQLServer, eDBMS.SQLServerExpress
+                Case eDBMS.eSQLServer, eDBMS.eSQLServer
                     result = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT TOP (1000) * FROM " & TableName, _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
-                Case eDBMS.Oracle
+                Case eDBMS.eOracle
                     result = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT * FROM " & TableName & " WHERE ROWNUM < 1001", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
-                Case eDBMS.PostgreSQL, eDBMS.SQLite
+                Case eDBMS.ePostGreSQL, eDBMS.eSQLite
                     result = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT * FROM " & TableName & " LIMIT 1000", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
                 Case Else
                     result = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT TOP (1000) * FROM " & TableName, _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)

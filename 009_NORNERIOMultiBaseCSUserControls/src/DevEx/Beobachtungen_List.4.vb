@@ -126,9 +126,9 @@ Namespace DevEx
 			' PostgreSQL and MariaDB return here, after the lock check but before the per-owner
 			' rights check, so on those systems any unlocked record counts as editable.
 			Select Case _App.Database.DBMS
-				Case eDBMS.PostgreSQL
+				Case eDBMS.ePostGreSQL
 					Return True
-				Case eDBMS.MariaDB
+				Case eDBMS.eMySQL
 					Return True
 			End Select
 
@@ -171,9 +171,9 @@ Namespace DevEx
 			End If
 
 			Select Case _App.Database.DBMS
-				Case eDBMS.PostgreSQL
+				Case eDBMS.ePostGreSQL
 					Return True
-				Case eDBMS.MariaDB
+				Case eDBMS.eMySQL
 					Return True
 			End Select
 
@@ -208,9 +208,9 @@ Namespace DevEx
 			' As in CanEdit, these database types skip the owner-based delete right once the lock
 			' check has passed.
 			Select Case _App.Database.DBMS
-				Case eDBMS.PostgreSQL
+				Case eDBMS.ePostGreSQL
 					Return True
-				Case eDBMS.MariaDB
+				Case eDBMS.eMySQL
 					Return True
 			End Select
 

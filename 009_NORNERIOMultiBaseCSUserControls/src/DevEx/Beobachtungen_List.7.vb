@@ -70,7 +70,7 @@ Partial Public Class Beobachtungen_List
                     .AddType("Zusatzfelder", Nothing)
                 Case Else
                     Select Case _App.Database.DBMS
-                        Case eDBMS.eConti_Standard, eDBMS.eSpatial_Standard
+                        Case eDBMS.eUnbekannt, eDBMS.eUnbekannt
                             .AddType("Aufnahmedaten", Nothing)
                             .AddType("Datenfelder", Nothing)
                             .AddType("Ortsdaten", Nothing)

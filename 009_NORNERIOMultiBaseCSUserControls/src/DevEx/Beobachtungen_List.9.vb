@@ -414,7 +414,7 @@ Partial Public Class Beobachtungen_List
 		End If
 
         If NewvalueShowFilterBar Then
-            GridGroupingControl.FilterBarModus = GridEx.eFilterBarModus.OnlyQueriedRows
+            GridGroupingControl.FilterBarModus = GridEx.eFilterBarModus.Extended
         End If
 
         GridGroupingControl.IsShowFilterBar = NewvalueShowFilterBar

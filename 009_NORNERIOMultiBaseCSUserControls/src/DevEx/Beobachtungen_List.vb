@@ -83,7 +83,7 @@ Partial Public Class Beobachtungen_List
         GridGroupingControl.AppTitle = ""
         GridGroupingControl.ColumnMinWidth = 100
         GridGroupingControl.Dock = DockStyle.Fill
-        GridGroupingControl.FilterBarModus = Standard.Controls.DevEx.GridEx.eFilterBarModus.WahlKategorieSuchkriterium
+        GridGroupingControl.FilterBarModus = Standard.Controls.DevEx.GridEx.eFilterBarModus.Extended
         GridGroupingControl.InternContextmenuOnHeaders_Enabled = False
         GridGroupingControl.InternContextmenuOnHeaders_ShowColumnSchema = False
         GridGroupingControl.InternContextmenuOnHeaders_ShowColumnSelector = False

@@ -38,7 +38,7 @@ Partial Class BirdBase_Logs
         GridLogs.AppTitle = ""
         GridLogs.ColumnMinWidth = 80
         GridLogs.Dock = DockStyle.Fill
-        GridLogs.FilterBarModus = Standard.Controls.DevEx.GridEx.eFilterBarModus.ExcelGleichWörter
+        GridLogs.FilterBarModus = Standard.Controls.DevEx.GridEx.eFilterBarModus.DropDown
         GridLogs.InternContextmenuOnHeaders_Enabled = False
         GridLogs.InternContextmenuOnHeaders_ShowColumnSchema = False
         GridLogs.InternContextmenuOnHeaders_ShowColumnSelector = False

@@ -38,7 +38,7 @@ Partial Class Briefe_List
         GridGroupingControl.AppTitle = ""
         GridGroupingControl.ColumnMinWidth = 100
         GridGroupingControl.Dock = DockStyle.Fill
-        GridGroupingControl.FilterBarModus = NORNERIO.Standard.Controls.DevEx.GridEx.eFilterBarModus.ueNurAnzeigen
+        GridGroupingControl.FilterBarModus = NORNERIO.Standard.Controls.DevEx.GridEx.eFilterBarModus.WennSichtbar
         GridGroupingControl.InternContextmenuOnHeaders_Enabled = False
         GridGroupingControl.InternContextmenuOnHeaders_ShowColumnSchema = False
         GridGroupingControl.InternContextmenuOnHeaders_ShowColumnSelector = False
@@ -73,7 +73,7 @@ Partial Class Briefe_List
         SimpleFilterBar.AllowKlammern = True
         SimpleFilterBar.AutoSizeMode = AutoSizeMode.GrowAndShrink
         SimpleFilterBar.AutoStartSearch = True
-        SimpleFilterBar.DBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.Unknown
+        SimpleFilterBar.DBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt
         SimpleFilterBar.Dock = DockStyle.Bottom
         SimpleFilterBar.FilterText = ""
         SimpleFilterBar.HeaderDescription = ""
@@ -85,7 +85,7 @@ Partial Class Briefe_List
         SimpleFilterBar.ShowFieldSelector = True
         SimpleFilterBar.Size = New Size(711, 110)
         SimpleFilterBar.TabIndex = 1
-        SimpleFilterBar.WildCardModus = NORNERIO.Standard.Controls.DevEx.SimpleFilterBar.eWildCardModus.ungesetzt
+        SimpleFilterBar.WildCardModus = NORNERIO.Standard.Controls.DevEx.SimpleFilterBar.eWildCardModus.Keine
         ' 
         ' Briefe_List
         ' 

@@ -93,7 +93,7 @@ Partial Class Daten_AdditionalFields
     Me.txtDurchgang.Name = "txtDurchgang"
     Me.txtDurchgang.Size = New System.Drawing.Size(117, 21)
     Me.txtDurchgang.TabIndex = 0
-    Me.txtDurchgang.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+    Me.txtDurchgang.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
     Me.txtDurchgang.Value = ""
     '
     'txtGeprueftAm
@@ -123,7 +123,7 @@ Partial Class Daten_AdditionalFields
     Me.txtGeprueftVon.Name = "txtGeprueftVon"
     Me.txtGeprueftVon.Size = New System.Drawing.Size(117, 21)
     Me.txtGeprueftVon.TabIndex = 2
-    Me.txtGeprueftVon.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.ComboEdit
+    Me.txtGeprueftVon.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
     '
     'txtGeprueftInfo
     '
@@ -137,7 +137,7 @@ Partial Class Daten_AdditionalFields
     Me.txtGeprueftInfo.Name = "txtGeprueftInfo"
     Me.txtGeprueftInfo.Size = New System.Drawing.Size(117, 21)
     Me.txtGeprueftInfo.TabIndex = 3
-    Me.txtGeprueftInfo.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+    Me.txtGeprueftInfo.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
     Me.txtGeprueftInfo.Value = ""
     '
     'txtMasse
@@ -152,7 +152,7 @@ Partial Class Daten_AdditionalFields
     Me.txtMasse.Name = "txtMasse"
     Me.txtMasse.Size = New System.Drawing.Size(117, 21)
     Me.txtMasse.TabIndex = 4
-    Me.txtMasse.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+    Me.txtMasse.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
     Me.txtMasse.Value = ""
     '
     'txtLenUnterarm
@@ -167,7 +167,7 @@ Partial Class Daten_AdditionalFields
     Me.txtLenUnterarm.Name = "txtLenUnterarm"
     Me.txtLenUnterarm.Size = New System.Drawing.Size(117, 21)
     Me.txtLenUnterarm.TabIndex = 5
-    Me.txtLenUnterarm.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+    Me.txtLenUnterarm.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
     Me.txtLenUnterarm.Value = ""
     '
     'txtLen5Finger
@@ -182,7 +182,7 @@ Partial Class Daten_AdditionalFields
     Me.txtLen5Finger.Name = "txtLen5Finger"
     Me.txtLen5Finger.Size = New System.Drawing.Size(117, 21)
     Me.txtLen5Finger.TabIndex = 6
-    Me.txtLen5Finger.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+    Me.txtLen5Finger.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
     Me.txtLen5Finger.Value = ""
     '
     'txtLenDaumen
@@ -197,7 +197,7 @@ Partial Class Daten_AdditionalFields
     Me.txtLenDaumen.Name = "txtLenDaumen"
     Me.txtLenDaumen.Size = New System.Drawing.Size(117, 21)
     Me.txtLenDaumen.TabIndex = 7
-    Me.txtLenDaumen.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+    Me.txtLenDaumen.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
     Me.txtLenDaumen.Value = ""
     '
     'txtMerkmal
@@ -212,7 +212,7 @@ Partial Class Daten_AdditionalFields
     Me.txtMerkmal.Name = "txtMerkmal"
     Me.txtMerkmal.Size = New System.Drawing.Size(117, 21)
     Me.txtMerkmal.TabIndex = 8
-    Me.txtMerkmal.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+    Me.txtMerkmal.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
     Me.txtMerkmal.Value = ""
     '
     'Root

@@ -511,7 +511,7 @@ Public Class Daten_AdditionalFields
         sFields.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.ComboDatasetTypDatenErfasser))
 
         With txtGeprueftVon
-          .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.ComboEdit
+          .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
           .OwnerForm = ParentForm
           .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.ComboDatasetTypDatenErfasser, True, 0), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.ComboDatasetTypDatenErfasser), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.ComboDatasetTypDatenErfasser), sFields)
         End With

@@ -148,7 +148,7 @@ Partial Public Class Daten_GeographicItems
             Exit Sub
         End If
 
-        clsFunctions.SetGridViewFont(viewItems, _App.Optionen.ViewSettings.ListItemSize, _App.Optionen.ViewSettings.ListItemFont)
+        NORNERIO.Standard.Controls.clsFunctions.SetGridViewFont(viewItems, _App.Optionen.ViewSettings.ListItemSize, _App.Optionen.ViewSettings.ListItemFont)
 
     End Sub
 

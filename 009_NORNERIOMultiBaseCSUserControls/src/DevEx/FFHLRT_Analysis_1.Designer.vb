@@ -78,7 +78,7 @@ Partial Class FFHLRT_Analysis_1
         Me.txtLRT.AccessibleName = "LRT"
         Me.txtLRT.Name = "txtLRT"
         Me.txtLRT.TabIndex = 0
-        Me.txtLRT.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Dropdown
+        Me.txtLRT.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'cboStartJahr
         '

@@ -165,7 +165,7 @@ Public Class FFHLRT_Analysis_1
                     sCodeList = "ID_LRT IN (" & sCodeList & ")"
                 End If
                 With txtLRT
-                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Dropdown
+                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHLRT, True, 0, 0, sCodeList, ""), sDisplayMember, _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHLRT), Visible)
                 End With

@@ -63,7 +63,7 @@ Partial Class FFHLRT_Analysis_10
         Me.txtLRT.AccessibleName = "LRT"
         Me.txtLRT.Name = "txtLRT"
         Me.txtLRT.TabIndex = 0
-        Me.txtLRT.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.SQL
+        Me.txtLRT.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'cboJahr
         '
@@ -74,7 +74,7 @@ Partial Class FFHLRT_Analysis_10
         Me.cboJahr.IsReadOnly = False
         Me.cboJahr.Name = "cboJahr"
         Me.cboJahr.TabIndex = 1
-        Me.cboJahr.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Liste
+        Me.cboJahr.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
         Me.cboJahr.Value = ""
         '
         'cboBundesland
@@ -86,7 +86,7 @@ Partial Class FFHLRT_Analysis_10
         Me.cboBundesland.IsReadOnly = False
         Me.cboBundesland.Name = "cboBundesland"
         Me.cboBundesland.TabIndex = 2
-        Me.cboBundesland.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Liste
+        Me.cboBundesland.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
         Me.cboBundesland.Value = ""
         '
         'Root

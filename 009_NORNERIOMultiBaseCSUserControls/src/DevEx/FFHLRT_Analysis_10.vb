@@ -76,7 +76,7 @@ Public Class FFHLRT_Analysis_10
     'Load combo-box data from DB 
     Public Sub LoadData()
         _IsLoading = True
-        _App.NetObjects.ComboBoxDatasets.Refresh(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Arteninfos_BFF)
+        _App.NetObjects.ComboBoxDatasets.Refresh(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHLRT)
 
         ' Passes the current LRT value through, so a reload keeps the selection. Blank text
         ' becomes "0".
@@ -129,22 +129,22 @@ Public Class FFHLRT_Analysis_10
             If sValue.Trim = "" Then sValue = "0"
             ' Rebuilds the table only when it is missing or the dataset left the cache. Otherwise
             ' only the values are reset.
-            If txtLRT.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Arteninfos_BFF) Then
+            If txtLRT.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHLRT) Then
                 alDummy.Clear()
                 alDummy.Add(sDisplayMember)
                 sWhere = _App.NetObjects.Functions.GetFFHIDsLRTInSQL(Application)
                 ' An empty ID list leaves sWhere empty rather than producing "IN ()".
                 If sWhere.Trim <> "" Then sWhere = "ID_LRT IN (" & sWhere & ")"
                 With txtLRT
-                    .Type = FilterTextBox.eType.SQL
+                    .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Arteninfos_BFF, True, 0, BaseClasses.clsEnums.eAddInType.None, sWhere, "- Alle LRT-Typen -"), sDisplayMember, _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Arteninfos_BFF), alDummy)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHLRT, True, 0, BaseClasses.clsEnums.eAddInType.Unbekannt, sWhere, "- Alle LRT-Typen -"), sDisplayMember, _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHLRT), alDummy)
                 End With
             Else
                 alDummy.Clear()
                 alDummy.Add(sDisplayMember)
                 txtLRT.VisibleColumns = alDummy
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtLRT.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Arteninfos_BFF)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtLRT.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHLRT)
             End If
 
             If txtLRT.DisplayMember <> sDisplayMember Then txtLRT.DisplayMember = sDisplayMember

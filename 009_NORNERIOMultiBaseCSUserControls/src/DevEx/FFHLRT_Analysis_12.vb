@@ -18,7 +18,7 @@ Partial Public Class FFHLRT_Analysis_12
     Private _IsLoading As Boolean = False
 
     <Browsable(False), EditorBrowsable(EditorBrowsableState.Never), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)>
-    Public Property Mode As clsEnums.eFFHMode = clsEnums.eFFHMode.eAuto
+    Public Property Mode As clsEnums.eFFHMode = clsEnums.eFFHMode.FFHMonitoring
 
     Private ReadOnly _Layout As New LayoutControl With {.Name = "LayoutMain", .Dock = DockStyle.Fill}
     Private ReadOnly _Root As LayoutControlGroup = _Layout.Root
@@ -39,7 +39,7 @@ Partial Public Class FFHLRT_Analysis_12
         txtLRT = New FilterTextBox With {.Name = "txtLRT",
                                          .AccessibleName = "Lebensraumtyp",
                                          .AccessibleDescription = "Lebensraumtyp, dessen Arten ausgegeben werden.",
-                                         .Type = FilterTextBox.eType.eDataTable}
+                                         .Type = FilterTextBox.eType.DropDown}
         cboUG = NeueListe("cboUG", "Untersuchungsgebiet", "Ein Untersuchungsgebiet oder alle.")
         cboBGR = NeueListe("cboBGR", "Biogeographische Region", "Biogeographische Region der Untersuchungsgebiete, aus ihrer BfN-Kennung.")
         cboZeitraum = NeueListe("cboZeitraum", "Zeitraum", "Ein Berichtszeitraum oder ein einzelnes Jahr.")
@@ -212,8 +212,8 @@ Partial Public Class FFHLRT_Analysis_12
         If sCustomFilter.Trim <> "" Then sCustomFilter = "ID_LRT IN (" & sCustomFilter & ")"
         With txtLRT
             .OwnerForm = Me.ParentForm
-            .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFH_LebensraumTypen, True, 0, clsEnums.eAddInType.eStandard, sCustomFilter),
-                          "Bezeichnung", _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFH_LebensraumTypen),
+            .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT, True, 0, clsEnums.eAddInType.Unbekannt, sCustomFilter),
+                          "Bezeichnung", _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT),
                           lstColumnsToHide)
             .DisplayMember = "Bezeichnung"
             If .MustRefresh Then .Refresh()
@@ -322,7 +322,7 @@ Partial Public Class FFHLRT_Analysis_12
         Dim oCbo As New Eingabe With {.Name = sName,
                                       .AccessibleName = sAccName,
                                       .AccessibleDescription = sAccDesc,
-                                      .Type = Eingabe.eType.eQualifizierteListe,
+                                      .Type = Eingabe.eType.DropDownList,
                                       .IsButtonVisible = False,
                                       .DisplayMember = "Text",
                                       .ValueMember = "Tag",

@@ -82,7 +82,7 @@ Partial Class FFHLRT_Analysis_2
         Me.txtLRT.Name = "txtLRT"
         Me.txtLRT.Size = New System.Drawing.Size(216, 22)
         Me.txtLRT.TabIndex = 0
-        Me.txtLRT.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Combo
+        Me.txtLRT.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'cboStartJahr
         '
@@ -95,7 +95,7 @@ Partial Class FFHLRT_Analysis_2
         Me.cboStartJahr.Name = "cboStartJahr"
         Me.cboStartJahr.Size = New System.Drawing.Size(216, 22)
         Me.cboStartJahr.TabIndex = 1
-        Me.cboStartJahr.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Combo
+        Me.cboStartJahr.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         Me.cboStartJahr.Value = ""
         '
         'cboEndJahr
@@ -109,7 +109,7 @@ Partial Class FFHLRT_Analysis_2
         Me.cboEndJahr.Name = "cboEndJahr"
         Me.cboEndJahr.Size = New System.Drawing.Size(216, 22)
         Me.cboEndJahr.TabIndex = 2
-        Me.cboEndJahr.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Combo
+        Me.cboEndJahr.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         Me.cboEndJahr.Value = ""
         '
         'cmdCheckAll

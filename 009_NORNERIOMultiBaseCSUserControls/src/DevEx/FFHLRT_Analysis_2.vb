@@ -11,7 +11,7 @@ Public Class FFHLRT_Analysis_2
 
     Private _App As clsApplication = Nothing
     Private _IsLoading As Boolean = False
-    Private _Mode As clsEnums.eFFHMode = clsEnums.eFFHMode.Standard
+    Private _Mode As clsEnums.eFFHMode = clsEnums.eFFHMode.FFHMonitoring
 
     Public Property Application As clsApplication
         Get
@@ -97,7 +97,7 @@ Public Class FFHLRT_Analysis_2
         ' registry nor reloads the list once per change.
         _IsLoading = True
 
-        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.FFHDaten)
+        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT)
 
         ' ID_LRT reads the current value, so a reload keeps the chosen habitat type.
         CheckCombo(txtLRT, CStr(ID_LRT))
@@ -159,7 +159,7 @@ Public Class FFHLRT_Analysis_2
 
             ' The table is rebuilt only on first use or when the cache has been dropped. Otherwise
             ' it is reused with its values cleared.
-            If (txtLRT.DataTable Is Nothing) Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.FFHDaten) = False Then
+            If (txtLRT.DataTable Is Nothing) Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT) = False Then
                 liVisible.Clear()
                 liVisible.Add(sDisplay)
 
@@ -167,15 +167,15 @@ Public Class FFHLRT_Analysis_2
                 ' An empty list of IDs leaves the table unfiltered.
                 If sWhere.Trim <> "" Then sWhere = "ID_LRT IN (" & sWhere & ")"
                 With txtLRT
-                    .Type = FilterTextBox.eType.Combo
+                    .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFHDaten, True, 0, clsEnums.eAddInType.None, sWhere, ""), sDisplay, _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFHDaten), liVisible)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT, True, 0, clsEnums.eAddInType.Unbekannt, sWhere, ""), sDisplay, _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT), liVisible)
                 End With
             Else
                 liVisible.Clear()
                 liVisible.Add(sDisplay)
                 txtLRT.VisibleColumns = liVisible
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtLRT.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFHDaten)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtLRT.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFHLRT)
             End If
 
             If txtLRT.DisplayMember <> sDisplay Then txtLRT.DisplayMember = sDisplay

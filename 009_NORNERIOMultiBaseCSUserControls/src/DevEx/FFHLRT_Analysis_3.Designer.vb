@@ -82,7 +82,7 @@ Partial Class FFHLRT_Analysis_3
         Me.txtLRT.Name = "txtLRT"
         Me.txtLRT.Size = New System.Drawing.Size(158, 22)
         Me.txtLRT.TabIndex = 0
-        Me.txtLRT.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.TextBox
+        Me.txtLRT.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'cboJahr
         '
@@ -95,7 +95,7 @@ Partial Class FFHLRT_Analysis_3
         Me.cboJahr.Name = "cboJahr"
         Me.cboJahr.Size = New System.Drawing.Size(158, 22)
         Me.cboJahr.TabIndex = 1
-        Me.cboJahr.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Liste
+        Me.cboJahr.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
         Me.cboJahr.Value = ""
         '
         'cboBundesland
@@ -109,7 +109,7 @@ Partial Class FFHLRT_Analysis_3
         Me.cboBundesland.Name = "cboBundesland"
         Me.cboBundesland.Size = New System.Drawing.Size(158, 22)
         Me.cboBundesland.TabIndex = 2
-        Me.cboBundesland.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Liste
+        Me.cboBundesland.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
         Me.cboBundesland.Value = ""
         '
         'cboErhaltungszustand

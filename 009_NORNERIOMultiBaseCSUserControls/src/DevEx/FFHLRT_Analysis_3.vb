@@ -138,9 +138,9 @@ Namespace DevEx
 					End If
 
 					With txtLRT
-						.Type = FilterTextBox.eType.Textbox
+						.Type = FilterTextBox.eType.DropDown
 						.OwnerForm = ParentForm
-						.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT, True, 0, clsEnums.eAddInType.Inaktiv, CustomWhereClause, ""), displayMember, _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT), visibleColumns)
+						.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT, True, 0, clsEnums.eAddInType.Unbekannt, CustomWhereClause, ""), displayMember, _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT), visibleColumns)
 					End With
 				Else
 					visibleColumns.Clear()

@@ -77,7 +77,7 @@ Partial Class FFHLRT_Analysis_4
         txtLRT.Name = "txtLRT"
         txtLRT.Size = New Size(149, 22)
         txtLRT.TabIndex = 0
-        txtLRT.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Comboliste
+        txtLRT.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDownList
         ' 
         ' cboJahr
         ' 
@@ -90,7 +90,7 @@ Partial Class FFHLRT_Analysis_4
         cboJahr.Name = "cboJahr"
         cboJahr.Size = New Size(149, 22)
         cboJahr.TabIndex = 1
-        cboJahr.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Combobox
+        cboJahr.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         cboJahr.Value = ""
         ' 
         ' cmdCheckAll

@@ -9,7 +9,7 @@ Public Class FFHLRT_Analysis_4
 
     Private _App As clsApplication = Nothing                'Initialisierungsparameter der Anwendung laden
     Private _IsLoading As Boolean = False
-    Private _Mode As eFFHMode = eFFHMode.LRT
+    Private _Mode As eFFHMode = eFFHMode.FFHMonitoring
 
     Public Property Application As clsApplication
         Get
@@ -72,7 +72,7 @@ Public Class FFHLRT_Analysis_4
         _IsLoading = True
 
         '1. LRT-Combo befüllen und auswählen
-        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.FFH_Lebensraumtyp)
+        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT)
         CheckCombo(txtLRT, CStr(ID_LRT))
 
         '2. Analysezeitraum laden
@@ -127,7 +127,7 @@ Public Class FFHLRT_Analysis_4
 
             ' The table is rebuilt when missing or no longer cached; otherwise only its values are
             ' cleared.
-            If txtLRT.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.FFH_Lebensraumtyp) Then
+            If txtLRT.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT) Then
                 lstFields.Clear()
                 lstFields.Add(strAnzeigeNameFeld)
 
@@ -136,9 +136,9 @@ Public Class FFHLRT_Analysis_4
                 If strLRT.Trim <> "" Then strLRT = "ID_LRT" & " IN (" & strLRT & ")"
 
                 With txtLRT
-                    .Type = FilterTextBox.eType.Comboliste
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm()
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFH_Lebensraumtyp, True, 0, eAddInType.None, strLRT, ""), strAnzeigeNameFeld, _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFH_Lebensraumtyp), lstFields)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT, True, 0, eAddInType.Unbekannt, strLRT, ""), strAnzeigeNameFeld, _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT), lstFields)
                 End With
             Else
                 lstFields.Clear()
@@ -146,7 +146,7 @@ Public Class FFHLRT_Analysis_4
 
                 txtLRT.VisibleColumns = lstFields
                 With txtLRT
-                    _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFH_Lebensraumtyp)
+                    _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFHLRT)
                 End With
             End If
 

@@ -68,7 +68,7 @@ Partial Class FFHLRT_Analysis_5
         txtLRT.AccessibleName = "LRT"
         txtLRT.Name = "txtLRT"
         txtLRT.TabIndex = 0
-        txtLRT.Type = Standard.Controls.DevEx.FilterTextBox.eType.Numeric
+        txtLRT.Type = Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         ' 
         ' cboOrt
         ' 
@@ -79,7 +79,7 @@ Partial Class FFHLRT_Analysis_5
         cboOrt.IsReadOnly = False
         cboOrt.Name = "cboOrt"
         cboOrt.TabIndex = 1
-        cboOrt.Type = Standard.Controls.DevEx.Eingabe.eType.Combo
+        cboOrt.Type = Standard.Controls.DevEx.Eingabe.eType.DropDown
         cboOrt.Value = ""
         ' 
         ' cboJahr
@@ -91,7 +91,7 @@ Partial Class FFHLRT_Analysis_5
         cboJahr.IsReadOnly = False
         cboJahr.Name = "cboJahr"
         cboJahr.TabIndex = 2
-        cboJahr.Type = Standard.Controls.DevEx.Eingabe.eType.Combo
+        cboJahr.Type = Standard.Controls.DevEx.Eingabe.eType.DropDown
         cboJahr.Value = ""
         ' 
         ' chk_UsePartPlaces

@@ -4,7 +4,7 @@ Public Class FFHLRT_Analysis_5
 
     Dim _App As NORNERIO.MultiBaseCS.BaseClasses.clsApplication = Nothing
     Dim _IsLoading As Boolean = False
-    Dim _Mode As MultiBaseCS.BaseClasses.clsEnums.eFFHMode = MultiBaseCS.BaseClasses.clsEnums.eFFHMode.eLRT
+    Dim _Mode As MultiBaseCS.BaseClasses.clsEnums.eFFHMode = MultiBaseCS.BaseClasses.clsEnums.eFFHMode.FFHMonitoring
 
     Public Property Application() As MultiBaseCS.BaseClasses.clsApplication
         Get
@@ -127,7 +127,7 @@ Public Class FFHLRT_Analysis_5
                     If sEinschraenkung.Trim() <> "" Then sEinschraenkung = "ID_LRT IN (" & sEinschraenkung & ")"
 
 
-                    txtLRT.Type = Standard.Controls.DevEx.FilterTextBox.eType.Numeric
+                    txtLRT.Type = Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     txtLRT.OwnerForm = Me.ParentForm
                     txtLRT.AddDataTable( _
                         _App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblFFH_LRT, True, 0, Nothing, sEinschraenkung, ""), _
@@ -171,7 +171,7 @@ Public Class FFHLRT_Analysis_5
         SQL.Append("WHERE Flag_Deleted=0 AND ")
         ' The mode decides which place type an area must have to be listed.
         Select Case Mode
-            Case MultiBaseCS.BaseClasses.clsEnums.eFFHMode.eFFT
+            Case MultiBaseCS.BaseClasses.clsEnums.eFFHMode.FFHMonitoring
                 SQL.Append("ID_LRT_FFH_BfN=" & ID_LRT & " AND GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=" & 44 & ")")
             Case Else
                 SQL.Append("ID_LRT_FFH_BfN=" & ID_LRT & " AND GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=" & 12 & ")")

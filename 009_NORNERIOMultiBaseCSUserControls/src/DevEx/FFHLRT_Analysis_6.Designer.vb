@@ -56,7 +56,7 @@ Partial Class FFHLRT_Analysis_6
         Me.cboJahr.IsReadOnly = False
         Me.cboJahr.Name = "cboJahr"
         Me.cboJahr.TabIndex = 0
-        Me.cboJahr.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Listbox
+        Me.cboJahr.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
         Me.cboJahr.Value = ""
         '
         'Root

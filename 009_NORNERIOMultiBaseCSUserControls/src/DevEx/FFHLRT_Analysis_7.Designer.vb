@@ -78,7 +78,7 @@ Partial Class FFHLRT_Analysis_7
         Me.txtLRT.AccessibleName = "LRT"
         Me.txtLRT.Name = "txtLRT"
         Me.txtLRT.TabIndex = 0
-        Me.txtLRT.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.NumberList
+        Me.txtLRT.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDownList
         '
         'cboJahr
         '
@@ -89,7 +89,7 @@ Partial Class FFHLRT_Analysis_7
         Me.cboJahr.IsReadOnly = False
         Me.cboJahr.Name = "cboJahr"
         Me.cboJahr.TabIndex = 1
-        Me.cboJahr.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Combo
+        Me.cboJahr.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         Me.cboJahr.Value = ""
         '
         'cboJahrBis
@@ -101,7 +101,7 @@ Partial Class FFHLRT_Analysis_7
         Me.cboJahrBis.IsReadOnly = False
         Me.cboJahrBis.Name = "cboJahrBis"
         Me.cboJahrBis.TabIndex = 2
-        Me.cboJahrBis.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Combo
+        Me.cboJahrBis.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         Me.cboJahrBis.Value = ""
         '
         'cboEPSG

@@ -95,7 +95,7 @@ Public Class FFHLRT_Analysis_7
         ' restored.
         _IsLoading = True
 
-        _App.NetObjects.ComboBoxDatasets.Refresh(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFH_LRT)
+        _App.NetObjects.ComboBoxDatasets.Refresh(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHLRT)
 
         CheckCombo(txtLRT, ID_LRT)
 
@@ -148,7 +148,7 @@ Public Class FFHLRT_Analysis_7
 
             ' The list is rebuilt only when it is missing or no longer cached; otherwise the
             ' existing table is reused and its values are cleared.
-            If txtLRT.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFH_LRT) Then
+            If txtLRT.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHLRT) Then
                 With txtLRT
                     lCols.Clear()
                     lCols.Add(sCol)
@@ -158,16 +158,16 @@ Public Class FFHLRT_Analysis_7
                     ' An empty ID list leaves the list unfiltered.
                     If sWhere.Trim <> "" Then sWhere = "ID_LRT IN (" & sWhere & ")"
 
-                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.NumberList
+                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFH_LRT, bWiderReader:=True, lFilterAddInType:=BaseClasses.clsEnums.eAddInType.IsNormAddIn, sWhere:=sWhere), sCol, _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFH_LRT), lCols)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHLRT, bWiderReader:=True, lFilterAddInType:=BaseClasses.clsEnums.eAddInType.Unbekannt, sWhere:=sWhere), sCol, _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHLRT), lCols)
                 End With
             Else
                 lCols.Clear()
                 lCols.Add(sCol)
 
                 txtLRT.VisibleColumns = lCols
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtLRT.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFH_LRT)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtLRT.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHLRT)
             End If
 
             If txtLRT.DisplayMember <> sCol Then txtLRT.DisplayMember = sCol

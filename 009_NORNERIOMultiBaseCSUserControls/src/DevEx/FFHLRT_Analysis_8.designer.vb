@@ -58,7 +58,7 @@ Partial Class FFHLRT_Analysis_8
         txtLRT.AccessibleName = "LRT"
         txtLRT.Name = "txtLRT"
         txtLRT.TabIndex = 0
-        txtLRT.Type = Standard.Controls.DevEx.FilterTextBox.eType.Combo
+        txtLRT.Type = Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         ' 
         ' cboJahr
         ' 
@@ -69,7 +69,7 @@ Partial Class FFHLRT_Analysis_8
         cboJahr.IsReadOnly = False
         cboJahr.Name = "cboJahr"
         cboJahr.TabIndex = 1
-        cboJahr.Type = Standard.Controls.DevEx.Eingabe.eType.Combo
+        cboJahr.Type = Standard.Controls.DevEx.Eingabe.eType.DropDown
         cboJahr.Value = ""
         ' 
         ' Root

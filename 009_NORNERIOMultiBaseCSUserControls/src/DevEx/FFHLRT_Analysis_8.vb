@@ -141,9 +141,9 @@ Public Class FFHLRT_Analysis_8
                     Filter = "ID_LRT IN (" & Filter & ")"
                 End If
                 With txtLRT
-                    .Type = FilterTextBox.eType.Combo
+                    .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.DS_lkoLRT_ID_LRT, True, 0, eAddInType.Add, Filter, "- Alle LRT-Typen -"), displayField, _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.DS_lkoLRT_ID_LRT), fields)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.DS_lkoLRT_ID_LRT, True, 0, eAddInType.Unbekannt, Filter, "- Alle LRT-Typen -"), displayField, _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.DS_lkoLRT_ID_LRT), fields)
                 End With
             Else
                 fields.Clear()

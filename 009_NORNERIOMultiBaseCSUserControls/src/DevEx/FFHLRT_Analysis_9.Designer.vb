@@ -87,7 +87,7 @@ Partial Class FFHLRT_Analysis_9
         Me.txtLRT.Name = "txtLRT"
         Me.txtLRT.Size = New System.Drawing.Size(216, 22)
         Me.txtLRT.TabIndex = 0
-        Me.txtLRT.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Combo
+        Me.txtLRT.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'cboStartJahr
         '
@@ -100,7 +100,7 @@ Partial Class FFHLRT_Analysis_9
         Me.cboStartJahr.Name = "cboStartJahr"
         Me.cboStartJahr.Size = New System.Drawing.Size(216, 22)
         Me.cboStartJahr.TabIndex = 1
-        Me.cboStartJahr.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Combo
+        Me.cboStartJahr.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         Me.cboStartJahr.Value = ""
         '
         'cboEndJahr
@@ -114,7 +114,7 @@ Partial Class FFHLRT_Analysis_9
         Me.cboEndJahr.Name = "cboEndJahr"
         Me.cboEndJahr.Size = New System.Drawing.Size(216, 22)
         Me.cboEndJahr.TabIndex = 2
-        Me.cboEndJahr.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Combo
+        Me.cboEndJahr.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         Me.cboEndJahr.Value = ""
         '
         'cboModus
@@ -128,7 +128,7 @@ Partial Class FFHLRT_Analysis_9
         Me.cboModus.Name = "cboModus"
         Me.cboModus.Size = New System.Drawing.Size(216, 22)
         Me.cboModus.TabIndex = 3
-        Me.cboModus.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Combo
+        Me.cboModus.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         Me.cboModus.Value = ""
         '
         'cmdCheckAll

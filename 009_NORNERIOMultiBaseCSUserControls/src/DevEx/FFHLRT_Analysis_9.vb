@@ -11,7 +11,7 @@ Public Class FFHLRT_Analysis_9
 
     Private _App As clsApplication = Nothing
     Private _IsLoading As Boolean = False
-    Private _Mode As clsEnums.eFFHMode = clsEnums.eFFHMode.Monitoring
+    Private _Mode As clsEnums.eFFHMode = clsEnums.eFFHMode.FFHMonitoring
 
 #Region "Deklarationsteil"
 
@@ -200,9 +200,9 @@ Public Class FFHLRT_Analysis_9
                 ' An empty ID list leaves the combo unfiltered.
                 If sWhere.Trim <> "" Then sWhere = "ID_LRT IN (" & sWhere & ")"
                 With txtLRT
-                    .Type = Standard.Controls.DevEx.FilterTextBox.eType.Combo
+                    .Type = Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFH_GruppeTypen, True, 0, clsEnums.eAddInType.Undefined, sWhere, ""), sDisplayColumn, _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFH_GruppeTypen), aVisibleColumns)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFH_GruppeTypen, True, 0, clsEnums.eAddInType.Unbekannt, sWhere, ""), sDisplayColumn, _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFH_GruppeTypen), aVisibleColumns)
                 End With
             Else
                 aVisibleColumns.Clear()

@@ -81,7 +81,7 @@ Partial Class FFHLRT_Analysis_Selector
         cboTool.Name = "cboTool"
         cboTool.Size = New Size(378, 22)
         cboTool.TabIndex = 0
-        cboTool.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Liste
+        cboTool.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
         cboTool.Value = ""
         ' 
         ' cboModus
@@ -93,7 +93,7 @@ Partial Class FFHLRT_Analysis_Selector
         cboModus.Name = "cboModus"
         cboModus.Size = New Size(378, 22)
         cboModus.TabIndex = 1
-        cboModus.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Liste
+        cboModus.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
         cboModus.Value = ""
         ' 
         ' panParameter

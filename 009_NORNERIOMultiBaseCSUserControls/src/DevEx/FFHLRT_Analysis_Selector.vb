@@ -654,7 +654,7 @@ Public Class FFHLRT_Analysis_Selector
     ''' <remarks></remarks>
     Public ReadOnly Property Mode As eFFHMode
         Get
-            If Not IsNumber(NZ(cboModus.Value, "")) Then Return eFFHMode.Monitoring
+            If Not IsNumber(NZ(cboModus.Value, "")) Then Return eFFHMode.FFHMonitoring
             Return CType(CInt(NZ(cboModus.Value, "")), eFFHMode)
         End Get
     End Property
@@ -979,13 +979,13 @@ Public Class FFHLRT_Analysis_Selector
         cboTool.Value = CStr(eFFHLRTAnalysisTool.ListeBewertungen__LRT_Zeitraum__Stichtags_SQL_)
 
         cboModus.Items.Clear()
-        cboModus.AddItem(CInt(eFFHMode.Monitoring), "FFH-Monitoring", "")
-        cboModus.AddItem(CInt(eFFHMode.Management), "FFH-Managementplanung", "")
+        cboModus.AddItem(CInt(eFFHMode.FFHMonitoring), "FFH-Monitoring", "")
+        cboModus.AddItem(CInt(eFFHMode.FFHManagement), "FFH-Managementplanung", "")
         cboModus.DisplayMember = "Text"
         cboModus.ValueMember = "Tag"
         ' Left unsorted so Monitoring stays first.
         cboModus.IsSorted = False
-        cboModus.Value = CStr(eFFHMode.Monitoring)
+        cboModus.Value = CStr(eFFHMode.FFHMonitoring)
         _IsLoading = False
     End Sub
 

@@ -111,7 +111,7 @@ Partial Public Class FFHLRT_Bewertungen
             .MultiSelect = False
             .IsCanEditCell = True
 
-            .BildlaufWaagerecht = Standard.Controls.DevEx.GridEx.eBildlauf.Nein
+            .BildlaufWaagerecht = Standard.Controls.DevEx.GridEx.eBildlauf.Aus
             .RahmenSichtbar = False
 
             .ListItemSize = _App.Optionen.ViewSettings.ListItemSize
@@ -132,8 +132,8 @@ Partial Public Class FFHLRT_Bewertungen
 
             ' This grid has no scroll bars, only its height is adjusted to the rows, whereas the
             ' assessment grid keeps vertical scrolling.
-            .BildlaufSenkrecht = Standard.Controls.DevEx.GridEx.eBildlauf.Nein
-            .BildlaufWaagerecht = Standard.Controls.DevEx.GridEx.eBildlauf.Nein
+            .BildlaufSenkrecht = Standard.Controls.DevEx.GridEx.eBildlauf.Aus
+            .BildlaufWaagerecht = Standard.Controls.DevEx.GridEx.eBildlauf.Aus
             .RahmenSichtbar = False
 
             .ListItemSize = _App.Optionen.ViewSettings.ListItemSize

@@ -417,7 +417,7 @@ Namespace DevEx
 				' On Access the stored GUID_Group is compared in upper case. Other DBMS compare
 				' the column as it is.
 				Select Case _App.Database.DBMS
-					Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access
+					Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess
 						GUID_Daten_Art = clsGlobalFunctions.NZ(_App.Database.DLookup("GUID_Daten", "tblDaten", "ID_Art=" & ID_Art & " AND UPPER(GUID_Group)=" & clsGlobalFunctions.FormatGUID(GUID_Group, _App.Database.OLEDBConnection, ",", True)), "").ToString
 
 					Case Else

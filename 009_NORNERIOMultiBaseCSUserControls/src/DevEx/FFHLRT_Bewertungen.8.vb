@@ -155,7 +155,7 @@ Partial Public Class FFHLRT_Bewertungen
 
     ' The vertical scrollbar is shown only while the overall rating grid is capped below its
     ' required height.
-    Dim eZeigeScrollbar = If(iSonderZuKlein, StdCtrlsDevEx.GridEx.eBildlauf.Senkrecht, StdCtrlsDevEx.GridEx.eBildlauf.Invisible)
+    Dim eZeigeScrollbar = If(iSonderZuKlein, StdCtrlsDevEx.GridEx.eBildlauf.BeiBedarf, StdCtrlsDevEx.GridEx.eBildlauf.Aus)
     If DataGrid_Gesamtbewertung.BildlaufSenkrecht <> eZeigeScrollbar Then
       DataGrid_Gesamtbewertung.BildlaufSenkrecht = eZeigeScrollbar
     End If
@@ -366,9 +366,9 @@ Partial Public Class FFHLRT_Bewertungen
         ' supply the expert rating and are still added below; the overall rating row is never
         ' added.
         Select Case iID_KBSLRT
-          Case _App.NetObjects.Functions.GetIDKBSLRT(clsEnums.eKBSLRTGruppe.Arteninventar)
+          Case _App.NetObjects.Functions.GetIDKBSLRT(clsEnums.eKBSLRTGruppe.Gesamtbewertung_Arteninventar)
             oAggregation.Gutachterlich_Art = iBewertungGutachterlich
-          Case _App.NetObjects.Functions.GetIDKBSLRT(clsEnums.eKBSLRTGruppe.Habitatstrukturen)
+          Case _App.NetObjects.Functions.GetIDKBSLRT(clsEnums.eKBSLRTGruppe.Gesamtbewertung_Habitatstrukturen)
             oAggregation.Gutachterlich_Hab = iBewertungGutachterlich
           Case _App.NetObjects.Functions.GetIDKBSLRT(clsEnums.eKBSLRTGruppe.Beeintraechtigungen)
             oAggregation.Gutachterlich_Beein = iBewertungGutachterlich
@@ -382,7 +382,7 @@ Partial Public Class FFHLRT_Bewertungen
       With dlgAggregation
         .Application = _App
         ' The caption is the habitat type name, followed by the site name when a site is set.
-        .Caption = StdCtrlsDevEx.Beschriftung.Wortgetreu(_App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.FFHLRT, CStr(_ID_LRT), clsEnums.eSprache.Deutsch) & If(Ort_UG Is Nothing, "", "; " & Ort_UG.Ortsbezeichnung))
+        .Caption = StdCtrlsDevEx.Beschriftung.Wortgetreu(_App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.FFHLRT, CStr(_ID_LRT), clsEnums.eSprache.German) & If(Ort_UG Is Nothing, "", "; " & Ort_UG.Ortsbezeichnung))
         .Bewertung_Arteninventar = oAggregation.BewertungArteninventar
         .Bewertung_Habitatstrukturen = oAggregation.BewertungHabitat
         .Bewertung_Beeintraechtigung = oAggregation.BewertungBeeintraechtigung

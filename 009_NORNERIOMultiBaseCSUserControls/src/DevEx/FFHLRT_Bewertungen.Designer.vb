@@ -168,7 +168,7 @@ Namespace DevEx
                     Case Else
                         Select Case oIDKBSLRT
                             Case _App.NetObjects.Functions.GetIDKBSLRT(clsEnums.eKBSLRTGruppe.ArtenInventar),
-                                    _App.NetObjects.Functions.GetIDKBSLRT(clsEnums.eKBSLRTGruppe.Habitatstrukturen),
+                                    _App.NetObjects.Functions.GetIDKBSLRT(clsEnums.eKBSLRTGruppe.Gesamtbewertung_Habitatstrukturen),
                                     _App.NetObjects.Functions.GetIDKBSLRT(clsEnums.eKBSLRTGruppe.Beeintraechtigungen),
                                     _App.NetObjects.Functions.GetIDKBSLRT(clsEnums.eKBSLRTGruppe.Gesamt)
 
@@ -185,7 +185,7 @@ Namespace DevEx
                     Case _App.NetObjects.Functions.GetIDKBSLRT(clsEnums.eKBSLRTGruppe.ArtenInventar)
                         DataGrid_Gesamtbewertung.Wert(I, "Bewertung_Grid") = oAggregation.BewertungArteninventar
                         oAggregation.Gutachterlich_Art = clsGlobalFunctions.NZ(DataGrid_Gesamtbewertung.Wert(I, "Bewertung_Gutachterlich_Grid"), 0)
-                    Case _App.NetObjects.Functions.GetIDKBSLRT(clsEnums.eKBSLRTGruppe.Habitatstrukturen)
+                    Case _App.NetObjects.Functions.GetIDKBSLRT(clsEnums.eKBSLRTGruppe.Gesamtbewertung_Habitatstrukturen)
                         DataGrid_Gesamtbewertung.Wert(I, "Bewertung_Grid") = oAggregation.BewertungHabitat
                         oAggregation.Gutachterlich_Hab = clsGlobalFunctions.NZ(DataGrid_Gesamtbewertung.Wert(I, "Bewertung_Gutachterlich_Grid"), 0)
                     Case _App.NetObjects.Functions.GetIDKBSLRT(clsEnums.eKBSLRTGruppe.Beeintraechtigungen)

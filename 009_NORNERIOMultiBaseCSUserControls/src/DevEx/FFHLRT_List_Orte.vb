@@ -19,7 +19,7 @@ Public Class FFHLRT_List_Orte
     <EditorBrowsable(EditorBrowsableState.Never)>
     Public Property Application As BaseClasses.clsApplication
 
-    Public Property Mode As BaseClasses.clsEnums.eFFHMode = BaseClasses.clsEnums.eFFHMode.eFFHMode_DateniDB
+    Public Property Mode As BaseClasses.clsEnums.eFFHMode = BaseClasses.clsEnums.eFFHMode.FFHMonitoring
     ''' <summary>
     ''' 0 leaves the list empty on reload; a negative value lists sites without restricting the
     ''' habitat type.
@@ -127,14 +127,14 @@ Public Class FFHLRT_List_Orte
 
                 If FFH_IDLRT > 0 Then
                     Select Case Mode
-                        Case BaseClasses.clsEnums.eFFHMode.eFFHMode_FME
+                        Case BaseClasses.clsEnums.eFFHMode.FFHMonitoring
                             sb.Append("(ID_LRT_FFH_BfN=" & FFH_IDLRT & " AND GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=" & CStr(44) & ")) ")
                         Case Else
                             sb.Append("(ID_LRT_FFH_BfN=" & FFH_IDLRT & " AND GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=" & CStr(12) & ")) ")
                     End Select
                 Else
                     Select Case Mode
-                        Case BaseClasses.clsEnums.eFFHMode.eFFHMode_FME
+                        Case BaseClasses.clsEnums.eFFHMode.FFHMonitoring
                             sb.Append("(GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=" & CStr(44) & ")) ")
                         Case Else
                             sb.Append("(GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=" & CStr(12) & ")) ")
@@ -144,7 +144,7 @@ Public Class FFHLRT_List_Orte
                 If FFH_IsShowTF Then sb.Append(") OR (")
             End If
 
-            If FFH_IsShowTF AndAlso Mode = BaseClasses.clsEnums.eFFHMode.eFFHMode_DateniDB Then
+            If FFH_IsShowTF AndAlso Mode = BaseClasses.clsEnums.eFFHMode.FFHMonitoring Then
                 If FFH_IDLRT > 0 Then
                     sb.Append("(ID_LRT_FFH_BfN=" & FFH_IDLRT & " AND GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=" & CStr(13) & ")) ")
                 Else

@@ -87,7 +87,7 @@ Partial Class FFHLRT_Selector
         Me.txtLRT.Name = "txtLRT"
         Me.txtLRT.Size = New System.Drawing.Size(199, 22)
         Me.txtLRT.TabIndex = 0
-        Me.txtLRT.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Combobox
+        Me.txtLRT.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtJahr
         '
@@ -97,7 +97,7 @@ Partial Class FFHLRT_Selector
         Me.txtJahr.Name = "txtJahr"
         Me.txtJahr.Size = New System.Drawing.Size(199, 22)
         Me.txtJahr.TabIndex = 1
-        Me.txtJahr.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Combobox
+        Me.txtJahr.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtUG
         '
@@ -107,7 +107,7 @@ Partial Class FFHLRT_Selector
         Me.txtUG.Name = "txtUG"
         Me.txtUG.Size = New System.Drawing.Size(199, 22)
         Me.txtUG.TabIndex = 2
-        Me.txtUG.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Combobox
+        Me.txtUG.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtTG
         '
@@ -117,7 +117,7 @@ Partial Class FFHLRT_Selector
         Me.txtTG.Name = "txtTG"
         Me.txtTG.Size = New System.Drawing.Size(199, 22)
         Me.txtTG.TabIndex = 3
-        Me.txtTG.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Combobox
+        Me.txtTG.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtBearbeiter
         '
@@ -127,7 +127,7 @@ Partial Class FFHLRT_Selector
         Me.txtBearbeiter.Name = "txtBearbeiter"
         Me.txtBearbeiter.Size = New System.Drawing.Size(199, 22)
         Me.txtBearbeiter.TabIndex = 4
-        Me.txtBearbeiter.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Combobox
+        Me.txtBearbeiter.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'ListBox
         '

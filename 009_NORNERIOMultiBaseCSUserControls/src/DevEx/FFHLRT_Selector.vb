@@ -612,7 +612,7 @@ Public Class FFHLRT_Selector
                 sColList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.eBenutzer))
 
                 With txtBearbeiter
-                    .Type = FilterTextBox.eType.Combobox
+                    .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = MyBase.ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.eBenutzer, True, 0, clsEnums.eAddInType.eNone, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.eBenutzer), _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.eBenutzer), sColList)
                 End With
@@ -654,7 +654,7 @@ Public Class FFHLRT_Selector
                 If sWhereClause_Filtered.Trim <> "" Then sWhereClause_Filtered = "ID_LRT IN (" & sWhereClause_Filtered & ")"
 
                 With txtLRT
-                    .Type = FilterTextBox.eType.Combobox
+                    .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = MyBase.ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.eFFHLRT_Selector_LRT, True, 0, clsEnums.eAddInType.eNone, sWhereClause_Filtered, ""), sDisplayMember, _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.eFFHLRT_Selector_LRT), sColList)
                 End With
@@ -689,8 +689,8 @@ Public Class FFHLRT_Selector
             ' Access keeps the braces. For SQL Server each brace is turned into a single quote, so
             ' a braced GUID becomes a quoted string literal.
             Select Case _App.Database.DBMS
-                Case eDBMS.AccessOLeDb
-                Case eDBMS.SQLServerOleDb
+                Case eDBMS.eAccess
+                Case eDBMS.eSQLServer
                     sWhereClause = sWhereClause.Replace("{", "'").Replace("}", "'")
             End Select
 
@@ -715,7 +715,7 @@ Public Class FFHLRT_Selector
                 Application.NetObjects.Functions.UpdateFFHSelectorUGTable(Application, oData, 0, Me.ID_LRT, Me.Jahr)
 
                 With txtUG
-                    .Type = FilterTextBox.eType.Combobox
+                    .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = MyBase.ParentForm
                     .AddDataTable(oData, _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.eFFHLRT_Selector_UG), _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.eFFHLRT_Selector_UG), sColList)
                 End With
@@ -1135,7 +1135,7 @@ Public Class FFHLRT_Selector
             'Das Combo leeren und wieder befüllen
             With txtTG
                 .ClearDataTable()
-                .Type = FilterTextBox.eType.Combobox
+                .Type = FilterTextBox.eType.DropDown
                 .OwnerForm = MyBase.ParentForm
                 .AddDataTable(oData, "DisplayMember", "ValueMember", oSort)
                 .Refresh()
@@ -1174,8 +1174,8 @@ Public Class FFHLRT_Selector
 
             'Wenn ausgewählter Wert nicht mehr in der Liste, dann leerer Wert
             Select Case _App.Database.DBMS
-                Case eDBMS.AccessOLeDb
-                Case eDBMS.SQLServerOleDb
+                Case eDBMS.eAccess
+                Case eDBMS.eSQLServer
                     sWhereClause = sWhereClause.Replace("{", "'").Replace("}", "'")
             End Select
 
@@ -1200,7 +1200,7 @@ Public Class FFHLRT_Selector
 
             With txtTG
                 .ClearDataTable()
-                .Type = FilterTextBox.eType.Combobox
+                .Type = FilterTextBox.eType.DropDown
                 .OwnerForm = MyBase.ParentForm
                 .AddDataTable(oData, "Ortsbezeichnung", "GUID_Ort", oSort)
                 .Refresh()

@@ -21,7 +21,7 @@ Public Class FFHLRT_Summary
     Dim _App As clsApplication = Nothing
     Dim _ID_LRT As Integer = 0
     Dim _Jahr As Integer = 0
-    Dim _Mode As clsEnums.eFFHMode = clsEnums.eFFHMode.geschuetzt
+    Dim _Mode As clsEnums.eFFHMode = clsEnums.eFFHMode.FFHMonitoring
     Dim _DoWork As Boolean = False
 
 #End Region
@@ -164,11 +164,11 @@ Public Class FFHLRT_Summary
         Sql.Append("SELECT MIN(tblFFHLRTBewertung.ID_LRT) AS ID_LRT, ")
         Sql.Append("MIN(Jahr) AS Jahr, ")
         Select Case _App.Database.DBMS
-            Case Enums.eDBMS.SQLServer
+            Case Enums.eDBMS.eSQLServer
                 Sql.Append("MIN(GUID_Ort) AS GUID_Ort, ")
-            Case Enums.eDBMS.Oracle
+            Case Enums.eDBMS.eOracle
                 Sql.Append("MIN(GUID_Ort) AS GUID_Ort, ")
-            Case Enums.eDBMS.PostgreSQL
+            Case Enums.eDBMS.ePostGreSQL
                 ' PostgreSQL has no MIN for uuid, so the value is cast to varchar and back.
                 ' GUID_Ort, ID_LRT and Jahr are all grouping keys, so each MIN returns the group's
                 ' own value.
@@ -178,11 +178,11 @@ Public Class FFHLRT_Summary
         Sql.Append("FROM tblFFHLRTBewertung ")
         Sql.Append("INNER JOIN tblFFHKBSLRT ON tblFFHLRTBewertung.ID_KBSLRT=tblFFHKBSLRT.ID_KBSLRT ")
         Select Case _App.Database.DBMS
-            Case Enums.eDBMS.SQLServer
+            Case Enums.eDBMS.eSQLServer
                 Sql.Append("WHERE ISNULL(tblFFHKBSLRT.Flag_Deleted,0)=0 AND ")
-            Case Enums.eDBMS.Oracle
+            Case Enums.eDBMS.eOracle
                 Sql.Append("WHERE NVL(tblFFHKBSLRT.Flag_Deleted,0)=0 AND ")
-            Case Enums.eDBMS.PostgreSQL
+            Case Enums.eDBMS.ePostGreSQL
                 Sql.Append("WHERE COALESCE(tblFFHKBSLRT.Flag_Deleted,0)=0 AND ")
         End Select
         ' The four IDs returned for these KBSLRT groups are excluded from the count.
@@ -195,16 +195,16 @@ Public Class FFHLRT_Summary
         ' means unset. Oracle stores an empty string as NULL and keeps Wert as a LOB, so it checks
         ' IS NOT NULL and the LOB length instead.
         Select Case _App.Database.DBMS
-            Case Enums.eDBMS.SQLServer
+            Case Enums.eDBMS.eSQLServer
                 Sql.Append("AND (ISNULL(Bewertung,0) > 0 OR ISNULL(Bewertung_Gutachterlich,0) > 0 OR ISNULL(Wert_String,'') <> '' OR ISNULL(CAST(Wert AS VARCHAR(MAX)),'') <> '' OR ISNULL(Wert_Long,-1) <> -1 OR ISNULL(Wert_Double,-1) <> -1) ")
-            Case Enums.eDBMS.Oracle
+            Case Enums.eDBMS.eOracle
                 Sql.Append("AND (NVL(Bewertung,0) > 0 OR NVL(Bewertung_Gutachterlich,0) > 0 OR Wert_String IS NOT NULL OR DBMS_LOB.GETLENGTH(Wert) > 0 OR NVL(Wert_Long,-1) <> -1 OR NVL(Wert_Double,-1) <> -1) ")
-            Case Enums.eDBMS.PostgreSQL
+            Case Enums.eDBMS.ePostGreSQL
                 Sql.Append("AND (COALESCE(Bewertung,0) > 0 OR COALESCE(Bewertung_Gutachterlich,0) > 0 OR COALESCE(Wert_String,'') <> '' OR COALESCE(Wert,'') <> '' OR COALESCE(Wert_Long,-1) <> -1 OR COALESCE(Wert_Double,-1) <> -1) ")
         End Select
 
         Select Case Mode
-            Case clsEnums.eFFHMode.extern
+            Case clsEnums.eFFHMode.FFHMonitoring
                 Sql.Append("AND tblFFHLRTBewertung.GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp IN (" & 44 & "))")
             Case Else
                 Sql.Append("AND tblFFHLRTBewertung.GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp IN (" & 12 & "))")

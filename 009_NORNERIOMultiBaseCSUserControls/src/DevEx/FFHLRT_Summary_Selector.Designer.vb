@@ -71,7 +71,7 @@ Partial Class FFHLRT_Summary_Selector
         Me.txtLRT.Name = "txtLRT"
         Me.txtLRT.Size = New System.Drawing.Size(361, 22)
         Me.txtLRT.TabIndex = 0
-        Me.txtLRT.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.GridDropdown
+        Me.txtLRT.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         Me.txtLRT.Value = ""
         '
         'cboJahr
@@ -83,7 +83,7 @@ Partial Class FFHLRT_Summary_Selector
         Me.cboJahr.Name = "cboJahr"
         Me.cboJahr.Size = New System.Drawing.Size(361, 22)
         Me.cboJahr.TabIndex = 1
-        Me.cboJahr.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Lookup
+        Me.cboJahr.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         Me.cboJahr.Value = ""
         '
         'cboModus
@@ -95,7 +95,7 @@ Partial Class FFHLRT_Summary_Selector
         Me.cboModus.Name = "cboModus"
         Me.cboModus.Size = New System.Drawing.Size(361, 22)
         Me.cboModus.TabIndex = 2
-        Me.cboModus.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Lookup
+        Me.cboModus.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         Me.cboModus.Value = ""
         '
         'cmdStart

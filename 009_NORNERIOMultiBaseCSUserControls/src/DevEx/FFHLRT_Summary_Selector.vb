@@ -40,8 +40,8 @@ Public Class FFHLRT_Summary_Selector
         Get
             ' Anything else, including an empty or non-numeric value, falls back to monitoring, so
             ' the item keys in ModusFuellen must match the eFFHMode values.
-            If clsGlobalFunctions.IsNumber(cboModus.Value) AndAlso CInt(cboModus.Value) = clsEnums.eFFHMode.FFHManagementplanung Then
-                Return clsEnums.eFFHMode.FFHManagementplanung
+            If clsGlobalFunctions.IsNumber(cboModus.Value) AndAlso CInt(cboModus.Value) = clsEnums.eFFHMode.FFHManagement Then
+                Return clsEnums.eFFHMode.FFHManagement
             Else
                 Return clsEnums.eFFHMode.FFHMonitoring
             End If
@@ -120,7 +120,7 @@ Public Class FFHLRT_Summary_Selector
                 List.Clear()
                 List.Add(sCaption)
                 With txtLRT
-                    .Type = Standard.Controls.DevEx.FilterTextBox.eType.comboPopup
+                    .Type = Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.LRTTable, True), _
                                   sCaption, _

@@ -88,7 +88,7 @@ Partial Class FFH_Analysis_1
 		Me.txtArt.AccessibleName = "Art"
 		Me.txtArt.Name = "txtArt"
 		Me.txtArt.TabIndex = 0
-		Me.txtArt.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.ComboEdit
+		Me.txtArt.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
 		'
 		'txtArtengruppe
 		'
@@ -96,7 +96,7 @@ Partial Class FFH_Analysis_1
 		Me.txtArtengruppe.AccessibleName = "Artengruppe"
 		Me.txtArtengruppe.Name = "txtArtengruppe"
 		Me.txtArtengruppe.TabIndex = 1
-		Me.txtArtengruppe.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.ComboEdit
+		Me.txtArtengruppe.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
 		'
 		'txtStartJahr
 		'
@@ -107,7 +107,7 @@ Partial Class FFH_Analysis_1
 		Me.txtStartJahr.IsReadOnly = False
 		Me.txtStartJahr.Name = "txtStartJahr"
 		Me.txtStartJahr.TabIndex = 2
-		Me.txtStartJahr.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Integer
+		Me.txtStartJahr.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
 		Me.txtStartJahr.Value = ""
 		'
 		'txtEndJahr
@@ -119,7 +119,7 @@ Partial Class FFH_Analysis_1
 		Me.txtEndJahr.IsReadOnly = False
 		Me.txtEndJahr.Name = "txtEndJahr"
 		Me.txtEndJahr.TabIndex = 3
-		Me.txtEndJahr.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Integer
+		Me.txtEndJahr.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
 		Me.txtEndJahr.Value = ""
 		'
 		'cboEPSG

@@ -151,7 +151,7 @@ Public Class FFH_Analysis_1
 		_IsLoading = True
 
 		' Refreshes the species dataset before CheckCombo decides whether to rebuild or reuse it.
-		Me._App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.FFH_Analysis_1_Art)
+		Me._App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.FFHArten)
 		Me.CheckCombo(Me.txtArt, CStr(Me.ID_Art))
 		If Me.ID_Artengruppe > 0 Then
 			Me.CheckCombo(Me.txtArtengruppe, CStr(Me.ID_Artengruppe))
@@ -191,23 +191,23 @@ Public Class FFH_Analysis_1
 
 			' The list is rebuilt when the combo has no table or the cached dataset is gone.
 			' Otherwise the existing table is reused and only its values are cleared.
-			If Me.txtArt.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.FFH_Analysis_1_Art) = False Then
+			If Me.txtArt.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.FFHArten) = False Then
 				arrVisibleFields.Clear
 				arrVisibleFields.Add(sDisplayMember)
 				sCustomSQl = _App.NetObjects.Functions.GetFFHIDsArtInSQL(Me.Application)
 				' An empty ID list leaves the species query unfiltered.
 				If sCustomSQl.Trim <> "" Then sCustomSQl = "ID_Art IN (" & sCustomSQl & ")"
 				With Me.txtArt
-					.Type = FilterTextBox.eType.ComboEdit
+					.Type = FilterTextBox.eType.DropDown
 					.OwnerForm = Me.ParentForm
-					.AddDataTable(Me._App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFH_Analysis_1_Art, True, 0, 0, sCustomSQl, ""), sDisplayMember, Me._App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFH_Analysis_1_Art), arrVisibleFields)
+					.AddDataTable(Me._App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFHArten, True, 0, 0, sCustomSQl, ""), sDisplayMember, Me._App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFHArten), arrVisibleFields)
 				End With
 			Else
 				arrVisibleFields.Clear
 				arrVisibleFields.Add(sDisplayMember)
 				Me.txtArt.VisibleColumns = arrVisibleFields
 				With Me.txtArt
-					Me._App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFH_Analysis_1_Art)
+					Me._App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFHArten)
 				End With
 			End If
 
@@ -228,20 +228,20 @@ Public Class FFH_Analysis_1
 				sValue = 0
 			End If
 
-			If Me.txtArtengruppe.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.FFH_Analysis_1_Gruppe) = False Then
+			If Me.txtArtengruppe.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.FFHArtengruppen) = False Then
 				arrVisibleFields.Clear
 				arrVisibleFields.Add(sDisplayMember)
 				With Me.txtArtengruppe
-					.Type = FilterTextBox.eType.ComboEdit
+					.Type = FilterTextBox.eType.DropDown
 					.OwnerForm = Me.ParentForm
-					.AddDataTable(Me._App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFH_Analysis_1_Gruppe, True, 0, 0, "", ""), sDisplayMember, Me._App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFH_Analysis_1_Gruppe), arrVisibleFields)
+					.AddDataTable(Me._App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFHArtengruppen, True, 0, 0, "", ""), sDisplayMember, Me._App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFHArtengruppen), arrVisibleFields)
 				End With
 			Else
 				arrVisibleFields.Clear
 				arrVisibleFields.Add(sDisplayMember)
 				Me.txtArtengruppe.VisibleColumns = arrVisibleFields
 				With Me.txtArtengruppe
-					Me._App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFH_Analysis_1_Gruppe)
+					Me._App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFHArtengruppen)
 				End With
 			End If
 

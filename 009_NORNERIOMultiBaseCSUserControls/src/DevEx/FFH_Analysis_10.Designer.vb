@@ -63,7 +63,7 @@ Partial Class FFH_Analysis_10
         txtArt.AccessibleName = "Art"
         txtArt.Name = "txtArt"
         txtArt.TabIndex = 0
-        txtArt.Type = Standard.Controls.DevEx.FilterTextBox.eType.MultiColumn
+        txtArt.Type = Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         ' 
         ' cboJahr
         ' 
@@ -74,7 +74,7 @@ Partial Class FFH_Analysis_10
         cboJahr.IsReadOnly = False
         cboJahr.Name = "cboJahr"
         cboJahr.TabIndex = 1
-        cboJahr.Type = Standard.Controls.DevEx.Eingabe.eType.Liste
+        cboJahr.Type = Standard.Controls.DevEx.Eingabe.eType.DropDownList
         cboJahr.Value = ""
         ' 
         ' cboBundesland
@@ -86,7 +86,7 @@ Partial Class FFH_Analysis_10
         cboBundesland.IsReadOnly = False
         cboBundesland.Name = "cboBundesland"
         cboBundesland.TabIndex = 2
-        cboBundesland.Type = Standard.Controls.DevEx.Eingabe.eType.Liste
+        cboBundesland.Type = Standard.Controls.DevEx.Eingabe.eType.DropDownList
         cboBundesland.Value = ""
         ' 
         ' Root

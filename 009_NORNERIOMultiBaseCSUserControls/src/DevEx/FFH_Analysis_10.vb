@@ -133,7 +133,7 @@ Public Class FFH_Analysis_10
             Dim comboArt = txtArt
             ' Builds the list only if there is no table yet or the cache was dropped; otherwise
             ' the existing table is reused.
-            If txtArt.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(eComboDatasetTyp.Art) = False Then 'Erstbefüllung
+            If txtArt.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(eComboDatasetTyp.FFHArten) = False Then 'Erstbefüllung
 
                 arrFields.Clear()
                 arrFields.Add(sFirstColumn)
@@ -144,16 +144,16 @@ Public Class FFH_Analysis_10
 
                 End If
 
-                comboArt.Type = FilterTextBox.eType.MultiColumn
+                comboArt.Type = FilterTextBox.eType.DropDown
                 comboArt.OwnerForm = Me.ParentForm
-                comboArt.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Art, True, 0, Nothing, sWhere, "- Alle Arten -"), sFirstColumn, _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Art), arrFields)
+                comboArt.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.FFHArten, True, 0, Nothing, sWhere, "- Alle Arten -"), sFirstColumn, _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.FFHArten), arrFields)
 
             Else
                 arrFields.Clear()
                 arrFields.Add(sFirstColumn)
                 txtArt.VisibleColumns = arrFields
 
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtArt.DataTable, eComboDatasetTyp.Art)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtArt.DataTable, eComboDatasetTyp.FFHArten)
             End If 'Erstbefüllung
 
             If txtArt.DisplayMember <> sFirstColumn Then txtArt.DisplayMember = sFirstColumn

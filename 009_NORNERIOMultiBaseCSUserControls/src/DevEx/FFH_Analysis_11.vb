@@ -64,7 +64,7 @@ Namespace DevEx
          ' The setting holds item values, not captions. The default "4,1,2,3" checks all four
          ' groups.
          vNumStr = Application.NetObjects.Registry.Get34uAppSetting(Application.Version.AppTitle, cRegistryGruppen, "4,1,2,3")
-         Dim aNummern = vNumStr.Split(","c, StringSplitOptions.None)
+         Dim aNummern = vNumStr.Split({","c}, StringSplitOptions.None)
 
          ' Detaching the handler keeps the restore from firing Bewertungen_EditValueChanged, which
          ' would write the setting back while it is still being loaded.

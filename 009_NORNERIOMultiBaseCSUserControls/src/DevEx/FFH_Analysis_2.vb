@@ -8,7 +8,7 @@ Namespace DevEx
 Public Class FFH_Analysis_2
    Private _App As clsApplication = Nothing
    Private _IsLoading As Boolean = False
-   Private _Mode As clsEnums.eFFHMode = clsEnums.eFFHMode.Beobachtung
+   Private _Mode As clsEnums.eFFHMode = clsEnums.eFFHMode.FFHMonitoring
 
    <ComponentModel.Browsable(False), ComponentModel.EditorBrowsable(ComponentModel.EditorBrowsableState.Never)> _
    Public Property Application() As clsApplication
@@ -176,7 +176,7 @@ Public Class FFH_Analysis_2
 
          ' The species table is rebuilt when missing or no longer cached. Otherwise only its
          ' values are cleared.
-         If txtArt.DataTable Is Nothing = True Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.viewFFHArt) = False Then
+         If txtArt.DataTable Is Nothing = True Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.FFHArten) = False Then
 
             Fields.Clear()
             Fields.Add(DisplayMember)
@@ -186,9 +186,9 @@ Public Class FFH_Analysis_2
             If Filter.Trim <> "" Then Filter = "ID_Art IN (" & Filter & ")"
 
             With txtArt
-               .Type = FilterTextBox.eType.ArtVorschlag
+               .Type = FilterTextBox.eType.DropDown
                .OwnerForm = ParentForm
-               .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.viewFFHArt, True, 0, clsEnums.eAddInType.None, Filter, ""), DisplayMember, _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.viewFFHArt), Fields)
+               .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFHArten, True, 0, clsEnums.eAddInType.Unbekannt, Filter, ""), DisplayMember, _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFHArten), Fields)
             End With
 
          Else
@@ -198,7 +198,7 @@ Public Class FFH_Analysis_2
             txtArt.VisibleColumns = Fields
 
             With txtArt
-               _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.viewFFHArt)
+               _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFHArten)
             End With
          End If
 

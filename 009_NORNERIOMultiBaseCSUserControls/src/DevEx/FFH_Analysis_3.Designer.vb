@@ -81,7 +81,7 @@ Partial Class FFH_Analysis_3
         txtArt.Name = "txtArt"
         txtArt.Size = New Size(158, 22)
         txtArt.TabIndex = 0
-        txtArt.Type = FilterTextBox.eType.Suchtext
+        txtArt.Type = FilterTextBox.eType.DropDown
         ' 
         ' cboJahr
         ' 
@@ -94,7 +94,7 @@ Partial Class FFH_Analysis_3
         cboJahr.Name = "cboJahr"
         cboJahr.Size = New Size(158, 22)
         cboJahr.TabIndex = 1
-        cboJahr.Type = Eingabe.eType.Auswahl
+        cboJahr.Type = Eingabe.eType.DropDownList
         cboJahr.Value = ""
         ' 
         ' cboBundesland
@@ -108,7 +108,7 @@ Partial Class FFH_Analysis_3
         cboBundesland.Name = "cboBundesland"
         cboBundesland.Size = New Size(158, 22)
         cboBundesland.TabIndex = 2
-        cboBundesland.Type = Eingabe.eType.Auswahl
+        cboBundesland.Type = Eingabe.eType.DropDownList
         cboBundesland.Value = ""
         ' 
         ' cboErhaltungszustand

@@ -46,7 +46,7 @@ Public Class FFH_Analysis_3
             ' Item 0 means all states and maps to Unbekannt; item 1 uses the application's own
             ' state.
             If CDbl(cboBundesland.Value) = 0.0# Then
-                Return Enums.eBundeslaender.Unbekannt
+                Return Enums.eBundeslaender.Uninitialized
             Else
                 Return Me.Application.System.Bundesland
             End If
@@ -159,7 +159,7 @@ Public Class FFH_Analysis_3
 
             ' The species table is rebuilt when there is none yet or the FFH dataset is not
             ' cached; otherwise the existing table is reused and its values cleared.
-            If Me.txtArt.DataTable Is Nothing Or Not Me._App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.FFH) Then
+            If Me.txtArt.DataTable Is Nothing Or Not Me._App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.FFHArten) Then
                 lstDisplayFields.Clear()
                 lstDisplayFields.Add(strDisplayField)
 
@@ -170,16 +170,16 @@ Public Class FFH_Analysis_3
                 End If
 
                 With Me.txtArt
-                    .Type = FilterTextBox.eType.Suchtext
+                    .Type = Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFH, True, 0, clsEnums.eAddInType.None, strObjectWhere, ""), strDisplayField, _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFH), lstDisplayFields)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFHArten, True, 0, clsEnums.eAddInType.Unbekannt, strObjectWhere, ""), strDisplayField, _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFHArten), lstDisplayFields)
                 End With
             Else
                 lstDisplayFields.Clear()
                 lstDisplayFields.Add(strDisplayField)
                 Me.txtArt.VisibleColumns = lstDisplayFields
                 With Me.txtArt
-                    _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFH)
+                    _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFHArten)
                 End With
             End If
 

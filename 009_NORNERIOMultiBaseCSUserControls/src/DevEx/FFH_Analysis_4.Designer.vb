@@ -77,7 +77,7 @@ Partial Class FFH_Analysis_4
         Me.txtArt.Name = "txtArt"
         Me.txtArt.Size = New System.Drawing.Size(183, 22)
         Me.txtArt.TabIndex = 0
-        Me.txtArt.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.ComboBox
+        Me.txtArt.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtJahr
         '
@@ -90,7 +90,7 @@ Partial Class FFH_Analysis_4
         Me.txtJahr.Name = "txtJahr"
         Me.txtJahr.Size = New System.Drawing.Size(183, 22)
         Me.txtJahr.TabIndex = 1
-        Me.txtJahr.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.eAllePlausibleZeichen
+        Me.txtJahr.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         Me.txtJahr.Value = ""
         '
         'cmdCheckAll

@@ -4,7 +4,7 @@ Public Class FFH_Analysis_4
 
     Private _App As BaseClasses.clsApplication = Nothing
     Private _IsLoading As Boolean = False
-    Private _Mode As BaseClasses.clsEnums.eFFHMode = BaseClasses.clsEnums.eFFHMode.Action
+    Private _Mode As BaseClasses.clsEnums.eFFHMode = BaseClasses.clsEnums.eFFHMode.FFHMonitoring
 
 #Region "Property Genutzt"
 
@@ -140,7 +140,7 @@ Public Class FFH_Analysis_4
 
             ' Builds the table when none exists or the cache no longer holds the species list;
             ' otherwise it reuses the table and only clears its values.
-            If txtArt.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.ListeFFHArt) = False Then
+            If txtArt.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHArten) = False Then
                 lFelder.Clear()
                 lFelder.Add(sDisplayMember)
 
@@ -149,10 +149,10 @@ Public Class FFH_Analysis_4
                 If sFilter.Trim <> "" Then sFilter = "ID_Art IN (" & sFilter & ")"
 
                 With txtArt
-                    .Type = Standard.Controls.DevEx.filterTextBox.eType.ComboBox
+                    .Type = Standard.Controls.DevEx.filterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.ListeFFHArt, True, 0, BaseClasses.clsEnums.eAddInType.Standard, sFilter),
-                                  sDisplayMember, _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.ListeFFHArt), lFelder)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHArten, True, 0, BaseClasses.clsEnums.eAddInType.Unbekannt, sFilter),
+                                  sDisplayMember, _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHArten), lFelder)
                 End With
             Else
                 lFelder.Clear()
@@ -160,7 +160,7 @@ Public Class FFH_Analysis_4
                 txtArt.VisibleColumns = lFelder
 
                 With txtArt
-                    _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.ListeFFHArt)
+                    _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHArten)
                 End With
             End If
 

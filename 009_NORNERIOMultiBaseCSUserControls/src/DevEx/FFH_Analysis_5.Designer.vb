@@ -75,7 +75,7 @@ Partial Class FFH_Analysis_5
         Me.txtArt.AccessibleName = "Art"
         Me.txtArt.Name = "txtArt"
         Me.txtArt.TabIndex = 0
-        Me.txtArt.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Zahl
+        Me.txtArt.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'cboTableModus
         '
@@ -86,7 +86,7 @@ Partial Class FFH_Analysis_5
         Me.cboTableModus.IsReadOnly = False
         Me.cboTableModus.Name = "cboTableModus"
         Me.cboTableModus.TabIndex = 1
-        Me.cboTableModus.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Auswahl
+        Me.cboTableModus.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
         Me.cboTableModus.Value = ""
         '
         'cboOrt
@@ -98,7 +98,7 @@ Partial Class FFH_Analysis_5
         Me.cboOrt.IsReadOnly = False
         Me.cboOrt.Name = "cboOrt"
         Me.cboOrt.TabIndex = 2
-        Me.cboOrt.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Auswahl
+        Me.cboOrt.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
         Me.cboOrt.Value = ""
         '
         'txtJahr
@@ -110,7 +110,7 @@ Partial Class FFH_Analysis_5
         Me.txtJahr.IsReadOnly = False
         Me.txtJahr.Name = "txtJahr"
         Me.txtJahr.TabIndex = 3
-        Me.txtJahr.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Jahr
+        Me.txtJahr.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         Me.txtJahr.Value = ""
         '
         'chk_UsePartPlaces

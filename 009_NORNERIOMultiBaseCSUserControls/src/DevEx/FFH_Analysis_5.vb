@@ -3,7 +3,7 @@ Public Class FFH_Analysis_5
     Private _App As BaseClasses.clsApplication = Nothing
     Private _IsLoading As Boolean = False
 
-    Private _Mode As BaseClasses.clsEnums.eFFHMode = BaseClasses.clsEnums.eFFHMode.Years2
+    Private _Mode As BaseClasses.clsEnums.eFFHMode = BaseClasses.clsEnums.eFFHMode.FFHMonitoring
 
 
 		<System.ComponentModel.Browsable(False), System.ComponentModel.EditorBrowsable(ComponentModel.EditorBrowsableState.Never)>
@@ -126,7 +126,7 @@ Public Class FFH_Analysis_5
 
             ' Rebuilds the species list when it has none yet or when the FFHArt dataset is no
             ' longer cached. Otherwise it reuses the table and only clears its values.
-            If txtArt.DataTable Is Nothing Or (_App.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHArt) = False) Then
+            If txtArt.DataTable Is Nothing Or (_App.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHArten) = False) Then
                 arrList.Clear()
                 arrList.Add(sDisplay)
 
@@ -134,15 +134,15 @@ Public Class FFH_Analysis_5
                 ' An empty ID list leaves the species list unfiltered.
                 If Sql.Trim <> "" Then Sql = "ID_Art IN (" & Sql & ")"
                 With txtArt
-                    .Type = Standard.Controls.DevEx.FilterTextBox.eType.Zahl
+                    .Type = Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHArt, True, 0, BaseClasses.clsEnums.eAddInType.unknown, Sql, ""), sDisplay, _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHArt), arrList)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHArten, True, 0, BaseClasses.clsEnums.eAddInType.Unbekannt, Sql, ""), sDisplay, _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHArten), arrList)
                 End With
             Else
                 arrList.Clear()
                 arrList.Add(sDisplay)
                 txtArt.VisibleColumns = arrList
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtArt.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHArt)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtArt.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHArten)
             End If
 
             If txtArt.DisplayMember <> sDisplay Then txtArt.DisplayMember = sDisplay
@@ -182,10 +182,10 @@ Public Class FFH_Analysis_5
         sSQL.Append("WHERE Flag_Deleted=0 AND ")
         ' Any mode other than Untersuchungsgebiete lists observation areas.
         Select Case Mode
-            Case BaseClasses.clsEnums.eFFHMode.Untersuchungsgebiete
-                sSQL.Append("ID_Art_FFH_BfN=" & ID_Art & " AND GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=" & BaseClasses.clsEnums.eATKSpecial.FFHUntersuchungsgebiet & ")")
+            Case BaseClasses.clsEnums.eFFHMode.FFHMonitoring
+                sSQL.Append("ID_Art_FFH_BfN=" & ID_Art & " AND GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=" & BaseClasses.clsEnums.eOrtstypen.FFH_Monitoring_Untersuchungsgebiet & ")")
             Case Else
-                sSQL.Append("ID_Art_FFH_BfN=" & ID_Art & " AND GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=" & BaseClasses.clsEnums.eATKSpecial.FFHObservationArea & ")")
+                sSQL.Append("ID_Art_FFH_BfN=" & ID_Art & " AND GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=" & BaseClasses.clsEnums.eOrtstypen.FFH_Managementplanung & ")")
         End Select
 
         ' The year filter is only added for a numeric year. It checks the period flag column that

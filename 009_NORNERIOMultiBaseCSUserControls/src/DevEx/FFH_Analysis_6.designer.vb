@@ -56,7 +56,7 @@ Partial Class FFH_Analysis_6
         Me.cboJahr.IsReadOnly = False
         Me.cboJahr.Name = "cboJahr"
         Me.cboJahr.TabIndex = 0
-        Me.cboJahr.Type = Standard.Controls.DevEx.Eingabe.eType.Liste
+        Me.cboJahr.Type = Standard.Controls.DevEx.Eingabe.eType.DropDownList
         Me.cboJahr.Value = ""
         '
         'Root

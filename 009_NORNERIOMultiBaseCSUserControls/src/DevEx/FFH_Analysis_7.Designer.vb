@@ -83,7 +83,7 @@ Partial Class FFH_Analysis_7
         txtArt.AccessibleName = "Art"
         txtArt.Name = "txtArt"
         txtArt.TabIndex = 0
-        txtArt.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Combo
+        txtArt.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         ' 
         ' cboJahr
         ' 
@@ -94,7 +94,7 @@ Partial Class FFH_Analysis_7
         cboJahr.IsReadOnly = False
         cboJahr.Name = "cboJahr"
         cboJahr.TabIndex = 1
-        cboJahr.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.ComboDropDown
+        cboJahr.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         cboJahr.Value = ""
         ' 
         ' cboJahrBis
@@ -106,7 +106,7 @@ Partial Class FFH_Analysis_7
         cboJahrBis.IsReadOnly = False
         cboJahrBis.Name = "cboJahrBis"
         cboJahrBis.TabIndex = 2
-        cboJahrBis.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.ComboDropDown
+        cboJahrBis.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         cboJahrBis.Value = ""
         ' 
         ' cboEPSG

@@ -156,7 +156,7 @@ Public Class FFH_Analysis_7
 
             ' The list is rebuilt only when there is no table yet or the cache lacks the dataset.
             ' Otherwise the table is reused and only its columns and values are reset.
-            If txtArt.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.ArtUser) Then
+            If txtArt.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.FFHArten) Then
                 mFields.Clear()
                 mFields.Add(sDisplay)
                 'Arten einschränken
@@ -166,9 +166,9 @@ Public Class FFH_Analysis_7
                     sSQL = "ID_Art IN (" & sSQL & ")"
                 End If
                 With txtArt
-                    .Type = FilterTextBox.eType.Combo
+                    .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.ArtUser, , , , sSQL), sDisplay, _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.ArtUser), mFields)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFHArten, , , , sSQL), sDisplay, _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFHArten), mFields)
                 End With
             Else
                 'Sichtbare Tabellenspalten auf die Angegebener Spalte reduzieren
@@ -177,7 +177,7 @@ Public Class FFH_Analysis_7
                 txtArt.VisibleColumns = mFields
                 'Leeren Datensatz hinzufügen und aktuell geöffneten Datensatz löschen
                 With txtArt
-                    _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.ArtUser)
+                    _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFHArten)
                 End With
             End If
 

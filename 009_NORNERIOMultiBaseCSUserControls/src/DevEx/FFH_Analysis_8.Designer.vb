@@ -58,7 +58,7 @@ Partial Class FFH_Analysis_8
         txtArt.AccessibleName = "Art"
         txtArt.Name = "txtArt"
         txtArt.TabIndex = 0
-        txtArt.Type = Standard.Controls.DevEx.FilterTextBox.eType.Combo
+        txtArt.Type = Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         ' 
         ' cboJahr
         ' 
@@ -69,7 +69,7 @@ Partial Class FFH_Analysis_8
         cboJahr.IsReadOnly = False
         cboJahr.Name = "cboJahr"
         cboJahr.TabIndex = 1
-        cboJahr.Type = Standard.Controls.DevEx.Eingabe.eType.Integer
+        cboJahr.Type = Standard.Controls.DevEx.Eingabe.eType.Textbox
         cboJahr.Value = ""
         ' 
         ' Root

@@ -94,7 +94,7 @@ Public Class FFH_Analysis_8
             If sValue.Trim = "" Then sValue = "0"
             ' Rebuilds the table when there is none or the FFH dataset is not cached. Otherwise it
             ' only clears the values.
-            If txtArt.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFH) Then
+            If txtArt.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHArten) Then
                 alSpaltenliste.Clear()
                 alSpaltenliste.Add(sSpaltenName1)
 
@@ -105,16 +105,16 @@ Public Class FFH_Analysis_8
                 End If
 
                 With txtArt
-                    .Type = Standard.Controls.DevEx.FilterTextBox.eType.Combo
+                    .Type = Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFH, True, 0, BaseClasses.clsEnums.eAddInType.Nothing, sWhere, "- Alle Arten -"), sSpaltenName1, _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFH), alSpaltenliste)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHArten, True, 0, BaseClasses.clsEnums.eAddInType.Unbekannt, sWhere, "- Alle Arten -"), sSpaltenName1, _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHArten), alSpaltenliste)
                 End With
             Else
                 alSpaltenliste.Clear()
                 alSpaltenliste.Add(sSpaltenName1)
                 txtArt.VisibleColumns = alSpaltenliste
                 With txtArt
-                    _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFH)
+                    _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHArten)
                 End With
             End If
 

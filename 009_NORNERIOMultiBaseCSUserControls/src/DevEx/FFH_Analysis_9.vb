@@ -10,7 +10,7 @@ Public Class FFH_Analysis_9
 
     Private _App As clsApplication = Nothing
     Private _IsLoading As Boolean = False
-    Private _Mode As clsEnums.eFFHMode = clsEnums.eFFHMode.Normal
+    Private _Mode As clsEnums.eFFHMode = clsEnums.eFFHMode.FFHMonitoring
 
     <Browsable(False), EditorBrowsable(ComponentModel.EditorBrowsableState.Never)>
     Public Overloads Property Application() As clsApplication
@@ -147,10 +147,10 @@ Public Class FFH_Analysis_9
             End If
         Next
 
-        cboModus.AddItem(CInt(clsEnums.eFFHSanKeyMode.Populationen), "Gesamtbew. Population")
-        cboModus.AddItem(CInt(clsEnums.eFFHSanKeyMode.Habitat), "Gesamtbew. Habitat")
-        cboModus.AddItem(CInt(clsEnums.eFFHSanKeyMode.Beeintraechtigung), "Gesamtbew. Beeinträchtigungen")
-        cboModus.AddItem(CInt(clsEnums.eFFHSanKeyMode.AlleGruppen), "Alle Gruppen")
+        cboModus.AddItem(CInt(clsEnums.eFFHSanKeyMode.Zustand_Population), "Gesamtbew. Population")
+        cboModus.AddItem(CInt(clsEnums.eFFHSanKeyMode.Zustand_Habitat), "Gesamtbew. Habitat")
+        cboModus.AddItem(CInt(clsEnums.eFFHSanKeyMode.Beeintraechtigungen), "Gesamtbew. Beeinträchtigungen")
+        cboModus.AddItem(CInt(clsEnums.eFFHSanKeyMode.Einzelbewertungen), "Alle Gruppen")
         cboModus.AddItem(CInt(clsEnums.eFFHSanKeyMode.GesamtBewertung), "Gesamtbewertung UG")
 
         ' Saved values are read with the current period, or GesamtBewertung for the mode, as
@@ -189,7 +189,7 @@ Public Class FFH_Analysis_9
             If sValue.Trim = "" Then sValue = "0"
             ' The table is rebuilt only when missing or no longer cached. Otherwise only its
             ' values are cleared.
-            If txtArt.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.ArtFFH) = False Then
+            If txtArt.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.FFHArten) = False Then
                 cols.Clear()
                 cols.Add(Field_Display)
                 SQLFilter = _App.NetObjects.Functions.GetFFHIDsArtInSQL(Application)
@@ -198,16 +198,16 @@ Public Class FFH_Analysis_9
                     SQLFilter = "ID_Art IN (" & SQLFilter & ")"
                 End If
                 With Me.txtArt
-                    .Type = FilterTextBox.eType.SingleItem
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.ArtFFH, True, 0, clsEnums.eAddInType.None, SQLFilter), Field_Display, _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.ArtFFH), cols)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFHArten, True, 0, clsEnums.eAddInType.Unbekannt, SQLFilter), Field_Display, _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFHArten), cols)
                 End With
             Else
                 cols.Clear()
                 cols.Add(Field_Display)
                 txtArt.VisibleColumns = cols
                 With Me.txtArt
-                    _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.ArtFFH)
+                    _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFHArten)
                 End With
             End If
             If Me.txtArt.DisplayMember <> Field_Display Then

@@ -81,7 +81,7 @@ Partial Class FFH_Analysis_Selector
         Me.cboTool.Name = "cboTool"
         Me.cboTool.Size = New System.Drawing.Size(378, 22)
         Me.cboTool.TabIndex = 0
-        Me.cboTool.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Combobox
+        Me.cboTool.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         Me.cboTool.Value = ""
         '
         'cboModus
@@ -93,7 +93,7 @@ Partial Class FFH_Analysis_Selector
         Me.cboModus.Name = "cboModus"
         Me.cboModus.Size = New System.Drawing.Size(378, 22)
         Me.cboModus.TabIndex = 1
-        Me.cboModus.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Combobox
+        Me.cboModus.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         Me.cboModus.Value = ""
         '
         'panParameter

@@ -35,7 +35,7 @@ Public Class FFH_Analysis_Selector
     Public ReadOnly Property TableModus As FFH_Analysis_5.eTableModus
         Get
             Select Case SelectedTool
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_5
+                Case clsEnums.eFFHAnalysisTool.Datenausgabe
                     Return FfH_Analysis_5.TableModus
             End Select
             ' Tools other than 5 report Beobachtungen.
@@ -46,9 +46,9 @@ Public Class FFH_Analysis_Selector
     Public ReadOnly Property EPSG As Integer
         Get
             Select Case SelectedTool
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_1
+                Case clsEnums.eFFHAnalysisTool.Art_Jahr_Zeitraum
                     Return FfH_Analysis_1.EPSG
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_7
+                Case clsEnums.eFFHAnalysisTool.Art_Jahr_Details
                     Return FfH_Analysis_7.EPSG
             End Select
             ' 0 means the selected tool has no such setting. The other getters here follow the
@@ -60,19 +60,19 @@ Public Class FFH_Analysis_Selector
     Public ReadOnly Property Jahr As Integer
         Get
             Select Case SelectedTool
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_3
+                Case clsEnums.eFFHAnalysisTool.Anzahl_UG_Flächen
                     Return FfH_Analysis_3.Jahr
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_6
+                Case clsEnums.eFFHAnalysisTool.Doppelte_Bewertungen
                     Return FfH_Analysis_6.Jahr
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_4
+                Case clsEnums.eFFHAnalysisTool.Datenqualität
                     Return FfH_Analysis_4.Jahr
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_5
+                Case clsEnums.eFFHAnalysisTool.Datenausgabe
                     Return FfH_Analysis_5.Jahr
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_7
+                Case clsEnums.eFFHAnalysisTool.Art_Jahr_Details
                     Return FfH_Analysis_7.Jahr
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_8
+                Case clsEnums.eFFHAnalysisTool.XML_Export_Errors
                     Return FfH_Analysis_8.Jahr
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_10
+                Case clsEnums.eFFHAnalysisTool.ABC_Auswertung
                     Return FfH_Analysis_10.Jahr
             End Select
             Return 0
@@ -82,13 +82,13 @@ Public Class FFH_Analysis_Selector
     Public ReadOnly Property Startjahr As Integer
         Get
             Select Case SelectedTool
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_1
+                Case clsEnums.eFFHAnalysisTool.Art_Jahr_Zeitraum
                     Return FfH_Analysis_1.StartJahr
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_2
+                Case clsEnums.eFFHAnalysisTool.Bestandsentwicklung
                     Return FfH_Analysis_2.StartJahr
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_9
+                Case clsEnums.eFFHAnalysisTool.Sankey_Bewertungen
                     Return FfH_Analysis_9.StartJahr
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_11
+                Case clsEnums.eFFHAnalysisTool.Bewertungsverlauf
                     Return FfH_Analysis_11.StartJahr
             End Select
             Return 0
@@ -98,16 +98,16 @@ Public Class FFH_Analysis_Selector
     Public ReadOnly Property Endjahr As Integer
         Get
             Select Case SelectedTool
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_1
+                Case clsEnums.eFFHAnalysisTool.Art_Jahr_Zeitraum
                     Return FfH_Analysis_1.EndJahr
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_2
+                Case clsEnums.eFFHAnalysisTool.Bestandsentwicklung
                     Return FfH_Analysis_2.EndJahr
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_9
+                Case clsEnums.eFFHAnalysisTool.Sankey_Bewertungen
                     Return FfH_Analysis_9.EndJahr
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_7
+                Case clsEnums.eFFHAnalysisTool.Art_Jahr_Details
                     ' Tool 7 supplies its end year from JahrBis.
                     Return FfH_Analysis_7.JahrBis
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_11
+                Case clsEnums.eFFHAnalysisTool.Bewertungsverlauf
                     Return FfH_Analysis_11.EndJahr
             End Select
             Return 0
@@ -117,7 +117,7 @@ Public Class FFH_Analysis_Selector
     Public ReadOnly Property ID_Artengruppe As Integer
         Get
             Select Case SelectedTool
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_1
+                Case clsEnums.eFFHAnalysisTool.Art_Jahr_Zeitraum
                     Return FfH_Analysis_1.ID_Artengruppe
             End Select
             Return 0
@@ -127,7 +127,7 @@ Public Class FFH_Analysis_Selector
     Public ReadOnly Property ID_SpezielleGruppe As Integer
         Get
             Select Case SelectedTool
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_1
+                Case clsEnums.eFFHAnalysisTool.Art_Jahr_Zeitraum
                     Return FfH_Analysis_1.ID_SpezielleGruppe
             End Select
             Return 0
@@ -143,16 +143,16 @@ Public Class FFH_Analysis_Selector
         DisplayParameter()
         Dim ctl As FilterTextBox
         Select Case SelectedTool
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_1 : ctl = FfH_Analysis_1.txtArt
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_2 : ctl = FfH_Analysis_2.txtArt
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_9 : ctl = FfH_Analysis_9.txtArt
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_3 : ctl = FfH_Analysis_3.txtArt
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_4 : ctl = FfH_Analysis_4.txtArt
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_5 : ctl = FfH_Analysis_5.txtArt
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_7 : ctl = FfH_Analysis_7.txtArt
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_8 : ctl = FfH_Analysis_8.txtArt
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_10 : ctl = FfH_Analysis_10.txtArt
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_11 : ctl = FfH_Analysis_11.txtArt
+            Case clsEnums.eFFHAnalysisTool.Art_Jahr_Zeitraum : ctl = FfH_Analysis_1.txtArt
+            Case clsEnums.eFFHAnalysisTool.Bestandsentwicklung : ctl = FfH_Analysis_2.txtArt
+            Case clsEnums.eFFHAnalysisTool.Sankey_Bewertungen : ctl = FfH_Analysis_9.txtArt
+            Case clsEnums.eFFHAnalysisTool.Anzahl_UG_Flächen : ctl = FfH_Analysis_3.txtArt
+            Case clsEnums.eFFHAnalysisTool.Datenqualität : ctl = FfH_Analysis_4.txtArt
+            Case clsEnums.eFFHAnalysisTool.Datenausgabe : ctl = FfH_Analysis_5.txtArt
+            Case clsEnums.eFFHAnalysisTool.Art_Jahr_Details : ctl = FfH_Analysis_7.txtArt
+            Case clsEnums.eFFHAnalysisTool.XML_Export_Errors : ctl = FfH_Analysis_8.txtArt
+            Case clsEnums.eFFHAnalysisTool.ABC_Auswertung : ctl = FfH_Analysis_10.txtArt
+            Case clsEnums.eFFHAnalysisTool.Bewertungsverlauf : ctl = FfH_Analysis_11.txtArt
             Case Else : Return
         End Select
         ' Tools without a species field have already returned, so ctl is set at this point.
@@ -160,37 +160,37 @@ Public Class FFH_Analysis_Selector
         ' The change handler is called directly only for these tools. Tools 3, 7, 8 and 10 get the
         ' value alone.
         Select Case SelectedTool
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_1 : FfH_Analysis_1.txtArt_ValueChanged(ctl)
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_2 : FfH_Analysis_2.txtArt_ValueChanged(ctl)
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_9 : FfH_Analysis_9.txtArt_ValueChanged(ctl)
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_4 : FfH_Analysis_4.txtArt_ValueChanged(ctl)
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_5 : FfH_Analysis_5.txtArt_ValueChanged(ctl)
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_11 : FfH_Analysis_11.txtArt_ValueChanged(ctl)
+            Case clsEnums.eFFHAnalysisTool.Art_Jahr_Zeitraum : FfH_Analysis_1.txtArt_ValueChanged(ctl)
+            Case clsEnums.eFFHAnalysisTool.Bestandsentwicklung : FfH_Analysis_2.txtArt_ValueChanged(ctl)
+            Case clsEnums.eFFHAnalysisTool.Sankey_Bewertungen : FfH_Analysis_9.txtArt_ValueChanged(ctl)
+            Case clsEnums.eFFHAnalysisTool.Datenqualität : FfH_Analysis_4.txtArt_ValueChanged(ctl)
+            Case clsEnums.eFFHAnalysisTool.Datenausgabe : FfH_Analysis_5.txtArt_ValueChanged(ctl)
+            Case clsEnums.eFFHAnalysisTool.Bewertungsverlauf : FfH_Analysis_11.txtArt_ValueChanged(ctl)
         End Select
     End Sub
 
     Public ReadOnly Property ID_Art As Integer
         Get
             Select Case SelectedTool
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_1
+                Case clsEnums.eFFHAnalysisTool.Art_Jahr_Zeitraum
                     Return FfH_Analysis_1.ID_Art
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_2
+                Case clsEnums.eFFHAnalysisTool.Bestandsentwicklung
                     Return FfH_Analysis_2.ID_Art
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_9
+                Case clsEnums.eFFHAnalysisTool.Sankey_Bewertungen
                     Return FfH_Analysis_9.ID_Art
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_3
+                Case clsEnums.eFFHAnalysisTool.Anzahl_UG_Flächen
                     Return FfH_Analysis_3.ID_Art
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_4
+                Case clsEnums.eFFHAnalysisTool.Datenqualität
                     Return FfH_Analysis_4.ID_Art
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_5
+                Case clsEnums.eFFHAnalysisTool.Datenausgabe
                     Return FfH_Analysis_5.ID_Art
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_7
+                Case clsEnums.eFFHAnalysisTool.Art_Jahr_Details
                     Return FfH_Analysis_7.ID_Art
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_8
+                Case clsEnums.eFFHAnalysisTool.XML_Export_Errors
                     Return FfH_Analysis_8.ID_Art
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_10
+                Case clsEnums.eFFHAnalysisTool.ABC_Auswertung
                     Return FfH_Analysis_10.ID_Art
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_11
+                Case clsEnums.eFFHAnalysisTool.Bewertungsverlauf
                     Return FfH_Analysis_11.ID_Art
             End Select
             Return 0
@@ -200,9 +200,9 @@ Public Class FFH_Analysis_Selector
     Public ReadOnly Property Bundesland As Enums.eBundeslaender
         Get
             Select Case SelectedTool
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_3
+                Case clsEnums.eFFHAnalysisTool.Anzahl_UG_Flächen
                     Return FfH_Analysis_3.Bundesland
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_10
+                Case clsEnums.eFFHAnalysisTool.ABC_Auswertung
                     Return FfH_Analysis_10.Bundesland
             End Select
         End Get
@@ -211,7 +211,7 @@ Public Class FFH_Analysis_Selector
     Public ReadOnly Property BioGeoReg As List(Of String)
         Get
             Select Case SelectedTool
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_3
+                Case clsEnums.eFFHAnalysisTool.Anzahl_UG_Flächen
                     Return FfH_Analysis_3.BioGeoReg
             End Select
             Return New List(Of String)
@@ -221,7 +221,7 @@ Public Class FFH_Analysis_Selector
     Public ReadOnly Property Ratings As List(Of String)
         Get
             Select Case SelectedTool
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_3
+                Case clsEnums.eFFHAnalysisTool.Anzahl_UG_Flächen
                     Return FfH_Analysis_3.Erhaltungszustand
             End Select
             Return New List(Of String)
@@ -231,7 +231,7 @@ Public Class FFH_Analysis_Selector
     Public ReadOnly Property Gruppen As List(Of Integer)
         Get
             Select Case SelectedTool
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_11
+                Case clsEnums.eFFHAnalysisTool.Bewertungsverlauf
                     Return FfH_Analysis_11.Gruppen
             End Select
             Return New List(Of Integer)
@@ -241,13 +241,13 @@ Public Class FFH_Analysis_Selector
     Public ReadOnly Property Orte As List(Of String)
         Get
             Select Case SelectedTool
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_2
+                Case clsEnums.eFFHAnalysisTool.Bestandsentwicklung
                     Return FfH_Analysis_2.Orte
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_9
+                Case clsEnums.eFFHAnalysisTool.Sankey_Bewertungen
                     Return FfH_Analysis_9.Orte
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_4
+                Case clsEnums.eFFHAnalysisTool.Datenqualität
                     Return FfH_Analysis_4.Orte
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_11
+                Case clsEnums.eFFHAnalysisTool.Bewertungsverlauf
                     Return FfH_Analysis_11.Orte
             End Select
             Return New List(Of String)
@@ -257,9 +257,9 @@ Public Class FFH_Analysis_Selector
     Public ReadOnly Property IsUsePartPlaces As Boolean
         Get
             Select Case SelectedTool
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_1
+                Case clsEnums.eFFHAnalysisTool.Art_Jahr_Zeitraum
                     Return FfH_Analysis_1.IsUsePartPlaces
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_5
+                Case clsEnums.eFFHAnalysisTool.Datenausgabe
                     Return FfH_Analysis_5.IsUsePartPlaces
             End Select
             Return False
@@ -269,7 +269,7 @@ Public Class FFH_Analysis_Selector
     Public ReadOnly Property IsUseAnzahl As Boolean
         Get
             Select Case SelectedTool
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_7
+                Case clsEnums.eFFHAnalysisTool.Art_Jahr_Details
                     Return FfH_Analysis_7.IsUseAnzahl
             End Select
             Return False
@@ -279,7 +279,7 @@ Public Class FFH_Analysis_Selector
     Public ReadOnly Property IsUseTGInfos As Boolean
         Get
             Select Case SelectedTool
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_7
+                Case clsEnums.eFFHAnalysisTool.Art_Jahr_Details
                     Return FfH_Analysis_7.IsUseTGInfos
             End Select
             Return False
@@ -289,7 +289,7 @@ Public Class FFH_Analysis_Selector
     Public ReadOnly Property IsUseUGBewertungen As Boolean
         Get
             Select Case SelectedTool
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_7
+                Case clsEnums.eFFHAnalysisTool.Art_Jahr_Details
                     Return FfH_Analysis_7.IsUseUGBewertungen
             End Select
             Return False
@@ -299,18 +299,18 @@ Public Class FFH_Analysis_Selector
     Public ReadOnly Property SanKeyMode As clsEnums.eFFHSanKeyMode
         Get
             Select Case SelectedTool
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_9
+                Case clsEnums.eFFHAnalysisTool.Sankey_Bewertungen
                     Return FfH_Analysis_9.SanKeyMode
             End Select
             ' Tools other than 9 report DieSelben.
-            Return clsEnums.eFFHSanKeyMode.DieSelben
+            Return clsEnums.eFFHSanKeyMode.Gesamtbewertung
         End Get
     End Property
 
     Public ReadOnly Property IsUseRatingYear As Boolean
         Get
             Select Case SelectedTool
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_1
+                Case clsEnums.eFFHAnalysisTool.Art_Jahr_Zeitraum
                     Return FfH_Analysis_1.IsUseRatingYear
             End Select
             Return False
@@ -320,10 +320,10 @@ Public Class FFH_Analysis_Selector
     Public ReadOnly Property GUID_Ort As String
         Get
             Select Case SelectedTool
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_5
+                Case clsEnums.eFFHAnalysisTool.Datenausgabe
                     ' The site of tool 5 is returned in the standard GUID format.
                     Return NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(FfH_Analysis_5.GUID_Ort)
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_11
+                Case clsEnums.eFFHAnalysisTool.Bewertungsverlauf
                     ' The preset site is returned only while it is still among the panel's sites.
                     ' Otherwise the result is "".
                     Return If(FfH_Analysis_11.Orte.Contains(_StartUG), _StartUG, "")
@@ -335,7 +335,7 @@ Public Class FFH_Analysis_Selector
     Public ReadOnly Property IsUseCRatings As Boolean
         Get
             Select Case SelectedTool
-                Case clsEnums.eFFHAnalysisTool.FFH_Analysis_1
+                Case clsEnums.eFFHAnalysisTool.Art_Jahr_Zeitraum
                     Return FfH_Analysis_1.IsUseCRatings
             End Select
             Return False
@@ -373,7 +373,7 @@ Public Class FFH_Analysis_Selector
     Public Property SelectedTool As clsEnums.eFFHAnalysisTool
         Get
             ' An empty or non-numeric combo value falls back to tool 1.
-            If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(cboTool.Value, "")) Then Return clsEnums.eFFHAnalysisTool.FFH_Analysis_1
+            If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(cboTool.Value, "")) Then Return clsEnums.eFFHAnalysisTool.Art_Jahr_Zeitraum
             Return CType(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(cboTool.Value, ""), clsEnums.eFFHAnalysisTool)
         End Get
         Set(value As clsEnums.eFFHAnalysisTool)
@@ -395,17 +395,17 @@ Public Class FFH_Analysis_Selector
     ''' </summary>
     Public Shared Function ToolName(Tool As clsEnums.eFFHAnalysisTool) As String
         Select Case Tool
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_3 : Return "Anzahl UG Flächen"
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_1 : Return "Art - Jahr - Zeitraum"
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_2 : Return "Entwicklung"
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_4 : Return "Datenqualität"
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_5 : Return "Datenausgabe"
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_6 : Return "Doppelte Bewertungen"
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_7 : Return "Art - Jahr - Details"
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_8 : Return "XML-Exportprüfung (BfN)"
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_10 : Return "Anteil ABC (BfN Merkmale)"
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_11 : Return "Bewertungsverlauf"
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_9 : Return "Entwicklung (Sankey-Diagramm)"
+            Case clsEnums.eFFHAnalysisTool.Anzahl_UG_Flächen : Return "Anzahl UG Flächen"
+            Case clsEnums.eFFHAnalysisTool.Art_Jahr_Zeitraum : Return "Art - Jahr - Zeitraum"
+            Case clsEnums.eFFHAnalysisTool.Bestandsentwicklung : Return "Entwicklung"
+            Case clsEnums.eFFHAnalysisTool.Datenqualität : Return "Datenqualität"
+            Case clsEnums.eFFHAnalysisTool.Datenausgabe : Return "Datenausgabe"
+            Case clsEnums.eFFHAnalysisTool.Doppelte_Bewertungen : Return "Doppelte Bewertungen"
+            Case clsEnums.eFFHAnalysisTool.Art_Jahr_Details : Return "Art - Jahr - Details"
+            Case clsEnums.eFFHAnalysisTool.XML_Export_Errors : Return "XML-Exportprüfung (BfN)"
+            Case clsEnums.eFFHAnalysisTool.ABC_Auswertung : Return "Anteil ABC (BfN Merkmale)"
+            Case clsEnums.eFFHAnalysisTool.Bewertungsverlauf : Return "Bewertungsverlauf"
+            Case clsEnums.eFFHAnalysisTool.Sankey_Bewertungen : Return "Entwicklung (Sankey-Diagramm)"
         End Select
         Return ""
     End Function
@@ -415,27 +415,27 @@ Public Class FFH_Analysis_Selector
     ''' </summary>
     Public Shared Function ToolDescription(Tool As clsEnums.eFFHAnalysisTool) As String
         Select Case Tool
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_3
+            Case clsEnums.eFFHAnalysisTool.Anzahl_UG_Flächen
                 Return "Zählt die Untersuchungsgebiete einer Art nach Erhaltungszustand, Bundesland und biogeographischer Region."
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_1
+            Case clsEnums.eFFHAnalysisTool.Art_Jahr_Zeitraum
                 Return "Zeigt je Untersuchungsgebiet und Jahr Habitatfläche, Nachweis und Reproduktion, wahlweise mit Bewertungen."
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_2
+            Case clsEnums.eFFHAnalysisTool.Bestandsentwicklung
                 Return "Zeigt die Bewertungen der Untersuchungsgebiete einer Art Jahr für Jahr über mehrere Berichtszeiträume."
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_4
+            Case clsEnums.eFFHAnalysisTool.Datenqualität
                 Return "Listet je Untersuchungsgebiet die Merkmale, deren Angaben fehlen oder auffällig sind."
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_5
+            Case clsEnums.eFFHAnalysisTool.Datenausgabe
                 Return "Gibt die Beobachtungen oder Bewertungen eines Untersuchungsgebietes für ein Jahr aus."
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_6
+            Case clsEnums.eFFHAnalysisTool.Doppelte_Bewertungen
                 Return "Findet Merkmale, die für dasselbe Gebiet und Jahr mehr als einmal bewertet sind."
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_7
+            Case clsEnums.eFFHAnalysisTool.Art_Jahr_Details
                 Return "Gibt je Untersuchungsgebiet und Teilfläche alle Merkmale und Bewertungen der gewählten Zeiträume aus."
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_8
+            Case clsEnums.eFFHAnalysisTool.XML_Export_Errors
                 Return "Prüft die Daten für den angegebenen Zeitraum im Bezug auf die Export-Schnittstelle zum BfN."
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_9
+            Case clsEnums.eFFHAnalysisTool.Sankey_Bewertungen
                 Return "Zeigt als Flussdiagramm, wie sich die Bewertungen von Berichtszeitraum zu Berichtszeitraum verschieben."
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_10
+            Case clsEnums.eFFHAnalysisTool.ABC_Auswertung
                 Return "Zeigt die Anteile der Bewertungen A, B und C je BfN-Merkmal."
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_11
+            Case clsEnums.eFFHAnalysisTool.Bewertungsverlauf
                 Return "Zeigt je Untersuchungsgebiet den Verlauf der Gesamt- und Teilbewertungen als Diagramm."
         End Select
         Return ""
@@ -444,7 +444,7 @@ Public Class FFH_Analysis_Selector
     Public ReadOnly Property Mode As clsEnums.eFFHMode
         Get
             ' An empty or non-numeric mode value falls back to Monitoring.
-            If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(cboModus.Value, "")) Then Return clsEnums.eFFHMode.Monitoring
+            If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(cboModus.Value, "")) Then Return clsEnums.eFFHMode.FFHMonitoring
             Return CType(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(cboModus.Value, ""), clsEnums.eFFHMode)
         End Get
     End Property
@@ -481,7 +481,7 @@ Public Class FFH_Analysis_Selector
     ''' </summary>
     Public Sub UGVorbelegen(GUID_Ort As String)
         If GUID_Ort Is Nothing OrElse GUID_Ort.Trim() = "" Then Return
-        If SelectedTool <> clsEnums.eFFHAnalysisTool.FFH_Analysis_11 Then Return
+        If SelectedTool <> clsEnums.eFFHAnalysisTool.Bewertungsverlauf Then Return
         ' The panel is shown, and its data loaded, before its site list is checked. The preset
         ' site is stored in the standard GUID format.
         DisplayParameter()
@@ -615,7 +615,7 @@ Public Class FFH_Analysis_Selector
         If _chkErloschene Is Nothing Then Return
         ' Tools 5, 6 and 8 always include extinct sites. For them the box is forced to checked and
         ' disabled. Other tools get the stored user choice back.
-        Dim istFix As Boolean = SelectedTool = clsEnums.eFFHAnalysisTool.FFH_Analysis_5 OrElse SelectedTool = clsEnums.eFFHAnalysisTool.FFH_Analysis_6 OrElse SelectedTool = clsEnums.eFFHAnalysisTool.FFH_Analysis_8
+        Dim istFix As Boolean = SelectedTool = clsEnums.eFFHAnalysisTool.Datenausgabe OrElse SelectedTool = clsEnums.eFFHAnalysisTool.Doppelte_Bewertungen OrElse SelectedTool = clsEnums.eFFHAnalysisTool.XML_Export_Errors
 
         ' The handler is detached so that the forced value and the reloaded value are not written
         ' back to the registry as if the user had chosen them.
@@ -710,68 +710,68 @@ Public Class FFH_Analysis_Selector
         If _App.Database.OLEDBConnection Is Nothing Then Return
 
         Select Case SelectedTool
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_1
+            Case clsEnums.eFFHAnalysisTool.Art_Jahr_Zeitraum
                 FfH_Analysis_1.Visible = True
                 ' Data is loaded only the first time a panel is shown after Application was set.
                 If Not _IsLoaded(1) Then
                     FfH_Analysis_1.LoadData()
                     _IsLoaded(1) = True
                 End If
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_2
+            Case clsEnums.eFFHAnalysisTool.Bestandsentwicklung
                 FfH_Analysis_2.Visible = True
                 If Not _IsLoaded(2) Then
                     FfH_Analysis_2.LoadData()
                     _IsLoaded(2) = True
                 End If
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_3
+            Case clsEnums.eFFHAnalysisTool.Anzahl_UG_Flächen
                 FfH_Analysis_3.Visible = True
                 If Not _IsLoaded(3) Then
                     FfH_Analysis_3.LoadData()
                     _IsLoaded(3) = True
                 End If
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_4
+            Case clsEnums.eFFHAnalysisTool.Datenqualität
                 FfH_Analysis_4.Visible = True
                 If Not _IsLoaded(4) Then
                     FfH_Analysis_4.LoadData()
                     _IsLoaded(4) = True
                 End If
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_5
+            Case clsEnums.eFFHAnalysisTool.Datenausgabe
                 FfH_Analysis_5.Visible = True
                 If Not _IsLoaded(5) Then
                     FfH_Analysis_5.LoadData()
                     _IsLoaded(5) = True
                 End If
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_6
+            Case clsEnums.eFFHAnalysisTool.Doppelte_Bewertungen
                 FfH_Analysis_6.Visible = True
                 If Not _IsLoaded(6) Then
                     FfH_Analysis_6.LoadData()
                     _IsLoaded(6) = True
                 End If
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_7
+            Case clsEnums.eFFHAnalysisTool.Art_Jahr_Details
                 FfH_Analysis_7.Visible = True
                 If Not _IsLoaded(7) Then
                     FfH_Analysis_7.LoadData()
                     _IsLoaded(7) = True
                 End If
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_8
+            Case clsEnums.eFFHAnalysisTool.XML_Export_Errors
                 FfH_Analysis_8.Visible = True
                 If Not _IsLoaded(8) Then
                     FfH_Analysis_8.LoadData()
                     _IsLoaded(8) = True
                 End If
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_9
+            Case clsEnums.eFFHAnalysisTool.Sankey_Bewertungen
                 FfH_Analysis_9.Visible = True
                 If Not _IsLoaded(9) Then
                     FfH_Analysis_9.LoadData()
                     _IsLoaded(9) = True
                 End If
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_10
+            Case clsEnums.eFFHAnalysisTool.ABC_Auswertung
                 FfH_Analysis_10.Visible = True
                 If Not _IsLoaded(10) Then
                     FfH_Analysis_10.LoadData()
                     _IsLoaded(10) = True
                 End If
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_11
+            Case clsEnums.eFFHAnalysisTool.Bewertungsverlauf
                 ' The mode is passed on before the first LoadData, so tool 11 loads for the
                 ' current mode.
                 FfH_Analysis_11.Mode = Mode
@@ -807,8 +807,8 @@ Public Class FFH_Analysis_Selector
         If _IsLoading Then Return
         Select Case SelectedTool
             ' Tools 6 and 8 make the mode selector read-only but keep its current value.
-            Case clsEnums.eFFHAnalysisTool.FFH_Analysis_6,
-                 clsEnums.eFFHAnalysisTool.FFH_Analysis_8
+            Case clsEnums.eFFHAnalysisTool.Doppelte_Bewertungen,
+                 clsEnums.eFFHAnalysisTool.XML_Export_Errors
                 cboModus.IsReadOnly = True
             Case Else
                 cboModus.IsReadOnly = False

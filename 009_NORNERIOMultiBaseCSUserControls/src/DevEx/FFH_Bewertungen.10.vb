@@ -77,13 +77,13 @@ Namespace DevEx
                         Select Case (iID_Kategorie)
                             ' These case values come from GetIDKBS and are evaluated for every
                             ' row. If two groups return the same ID, the first matching case wins.
-                            Case _App.NetObjects.Functions.GetIDKBS(clsEnums.eKBSGruppe.Population)
+                            Case _App.NetObjects.Functions.GetIDKBS(clsEnums.eKBSGruppe.Gesamtbewertung_Zustand_Population)
                                 oFFHAggregation.Gutachterlich_Pop = iBewertung_Gutachterlich
 
                             Case _App.NetObjects.Functions.GetIDKBS(clsEnums.eKBSGruppe.Habitat)
                                 oFFHAggregation.Gutachterlich_Hab = iBewertung_Gutachterlich
 
-                            Case _App.NetObjects.Functions.GetIDKBS(clsEnums.eKBSGruppe.Beeintraechtigung)
+                            Case _App.NetObjects.Functions.GetIDKBS(clsEnums.eKBSGruppe.Gesamtbewertung_Beeinträchtigungen)
                                 oFFHAggregation.Gutachterlich_Beein = iBewertung_Gutachterlich
 
                             Case _App.NetObjects.Functions.GetIDKBS(clsEnums.eKBSGruppe.Gesamtbewertung)

@@ -128,7 +128,7 @@ Namespace DevEx
         .IsCanEditCell = True
 
         ' The ratings grid never scrolls horizontally but can still scroll vertically.
-        .BildlaufWaagerecht = NORNERIO.Standard.Controls.DevEx.GridEx.eBildlauf.kein_Bildlauf
+        .BildlaufWaagerecht = NORNERIO.Standard.Controls.DevEx.GridEx.eBildlauf.Aus
         .RahmenSichtbar = False
 
         .ListItemSize = _App.Optionen.ViewSettings.ListItemSize
@@ -148,8 +148,8 @@ Namespace DevEx
         .IsCanEditCell = True
 
         ' The overall rating grid gets no scrolling in either direction.
-        .BildlaufSenkrecht = NORNERIO.Standard.Controls.DevEx.GridEx.eBildlauf.kein_Bildlauf
-        .BildlaufWaagerecht = NORNERIO.Standard.Controls.DevEx.GridEx.eBildlauf.kein_Bildlauf
+        .BildlaufSenkrecht = NORNERIO.Standard.Controls.DevEx.GridEx.eBildlauf.Aus
+        .BildlaufWaagerecht = NORNERIO.Standard.Controls.DevEx.GridEx.eBildlauf.Aus
         .RahmenSichtbar = False
 
         .ListItemSize = _App.Optionen.ViewSettings.ListItemSize

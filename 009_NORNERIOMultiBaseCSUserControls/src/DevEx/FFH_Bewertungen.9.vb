@@ -292,7 +292,7 @@ Partial Public Class FFH_Bewertungen
         End If
 
         ' senkrechten Bildlauf nur bei begrenzter Höhe
-        Dim Bildlauf As NORNERIO.Standard.Controls.DevEx.GridEx.eBildlauf = If(bGedeckelt, NORNERIO.Standard.Controls.DevEx.GridEx.eBildlauf.Ja, NORNERIO.Standard.Controls.DevEx.GridEx.eBildlauf.Nein)
+        Dim Bildlauf As NORNERIO.Standard.Controls.DevEx.GridEx.eBildlauf = If(bGedeckelt, NORNERIO.Standard.Controls.DevEx.GridEx.eBildlauf.Immer, NORNERIO.Standard.Controls.DevEx.GridEx.eBildlauf.Aus)
         ' Scrolling is written only when it differs from the current value.
         If Me.DataGrid_Gesamtbewertung.BildlaufSenkrecht <> Bildlauf Then
             Me.DataGrid_Gesamtbewertung.BildlaufSenkrecht = Bildlauf

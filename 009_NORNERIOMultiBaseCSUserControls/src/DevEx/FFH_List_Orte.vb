@@ -30,7 +30,7 @@ Public Class FFH_List_Orte
     <EditorBrowsable(EditorBrowsableState.Never)> _
     Public Property Application As NORNERIO.MultiBaseCS.BaseClasses.clsApplication
 
-    Public Property Mode As NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHMode = eFFHMode.FFH_Flora
+    Public Property Mode As NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFFHMode = eFFHMode.FFHMonitoring
 
     Public Property FFH_IDArt As Integer = 0
 
@@ -133,7 +133,7 @@ Public Class FFH_List_Orte
                 If FFH_IsShowTF Then strSQL.Append("(")
                 If FFH_IDArt > 0 Then
                     Select Case Mode
-                        Case eFFHMode.FFH_Habitat
+                        Case eFFHMode.FFHMonitoring
                             ' Habitat mode selects a different site type than the other modes.
                             strSQL.Append("(ID_Art_FFH_BfN=" & CStr(FFH_IDArt) & " AND GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=" & CStr(44) & ")) ")
                         Case Else
@@ -141,7 +141,7 @@ Public Class FFH_List_Orte
                     End Select
                 Else
                     Select Case Mode
-                        Case eFFHMode.FFH_Habitat
+                        Case eFFHMode.FFHMonitoring
                             strSQL.Append("(GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=" & CStr(44) & ")) ")
                         Case Else
                             strSQL.Append("(GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=" & CStr(12) & ")) ")
@@ -150,7 +150,7 @@ Public Class FFH_List_Orte
                 If FFH_IsShowTF Then strSQL.Append(") OR (")
             End If
             If FFH_IsShowTF Then
-                If Mode = eFFHMode.FFH_Flora Then
+                If Mode = eFFHMode.FFHMonitoring Then
                     If FFH_IDArt > 0 Then
                         strSQL.Append("(ID_Art_FFH_BfN=" & CStr(FFH_IDArt) & " AND GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=" & CStr(13) & ")) ")
                     Else

@@ -82,7 +82,7 @@ Partial Class FFH_Selector
         Me.txtArt.Name = "txtArt"
         Me.txtArt.Size = New System.Drawing.Size(199, 22)
         Me.txtArt.TabIndex = 0
-        Me.txtArt.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Unbound
+        Me.txtArt.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtJahr
         '
@@ -92,7 +92,7 @@ Partial Class FFH_Selector
         Me.txtJahr.Name = "txtJahr"
         Me.txtJahr.Size = New System.Drawing.Size(199, 22)
         Me.txtJahr.TabIndex = 1
-        Me.txtJahr.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Unbound
+        Me.txtJahr.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtUG
         '
@@ -102,7 +102,7 @@ Partial Class FFH_Selector
         Me.txtUG.Name = "txtUG"
         Me.txtUG.Size = New System.Drawing.Size(199, 22)
         Me.txtUG.TabIndex = 2
-        Me.txtUG.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Unbound
+        Me.txtUG.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtTG
         '
@@ -112,7 +112,7 @@ Partial Class FFH_Selector
         Me.txtTG.Name = "txtTG"
         Me.txtTG.Size = New System.Drawing.Size(199, 22)
         Me.txtTG.TabIndex = 3
-        Me.txtTG.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Unbound
+        Me.txtTG.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtBearbeiter
         '
@@ -122,7 +122,7 @@ Partial Class FFH_Selector
         Me.txtBearbeiter.Name = "txtBearbeiter"
         Me.txtBearbeiter.Size = New System.Drawing.Size(199, 22)
         Me.txtBearbeiter.TabIndex = 4
-        Me.txtBearbeiter.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Unbound
+        Me.txtBearbeiter.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'ListBox
         '

@@ -648,7 +648,7 @@ Public Class FFH_Selector
                 oListColumns.Clear()
                 oListColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Users_All))
                 With txtBearbeiter
-                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Unbound
+                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Users_All, True), _
                                   _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Users_All), _
@@ -690,7 +690,7 @@ Public Class FFH_Selector
                 End If
 
                 With txtArt
-                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Unbound
+                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Arten_FFH, True, , , sSQLWhere), _
                                   sDisplayValue, _
@@ -723,7 +723,7 @@ Public Class FFH_Selector
             '+++ VOLL
             sSQLWhere = Me.WhereClause_UG
 
-            If _App.Database.DBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSSQL Then
+            If _App.Database.DBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer Then
                 ' Braces become single quotes for MSSQL. This runs before the Tag comparison, so
                 ' Tag always stores the converted text.
                 sSQLWhere = sSQLWhere.Replace("{", "'").Replace("}", "'")
@@ -746,7 +746,7 @@ Public Class FFH_Selector
                 Application.NetObjects.Functions.UpdateFFHSelectorUGTable(Application, oDatatable, Me.ID_Art, 0, Me.Jahr)
 
                 With txtUG
-                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Unbound
+                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(oDatatable, _
                                   _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Orte_FFH), _
@@ -1128,7 +1128,7 @@ Public Class FFH_Selector
             oListColumns.Add("DisplayMember")
             With Me.txtTG
                 .ClearDataTable()
-                .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Unbound
+                .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                 .OwnerForm = Me.ParentForm
                 .AddDataTable(oDatatable, "DisplayMember", "ValueMember", oListColumns)
                 .Refresh()
@@ -1171,7 +1171,7 @@ Public Class FFH_Selector
             '++ Liste wird nicht mehr gefüllt
             _ListeWirdGefuellt = False
 
-            If _App.Database.DBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSSQL Then
+            If _App.Database.DBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer Then
                 sWhere = sWhere.Replace("{", "'").Replace("}", "'")
             End If
 
@@ -1191,7 +1191,7 @@ Public Class FFH_Selector
             oListColumns.Add("Ortsbezeichnung")
             With txtTG
                 .ClearDataTable()
-                .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Unbound
+                .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                 .OwnerForm = Me.ParentForm
                 .AddDataTable(oDatatable, "Ortsbezeichnung", "GUID_Ort", oListColumns)
                 .Refresh()

@@ -22,7 +22,7 @@ Public Class FFH_Summary
     Private _App As clsApplication = Nothing
     Private _ID_Art As Integer = 0
     Private _Jahr As Integer = 0
-    Private _Mode As eFFHMode = eFFHMode.Fauna
+    Private _Mode As eFFHMode = eFFHMode.FFHMonitoring
     Private _DoWork As Boolean = False
 
 #End Region 'Fields
@@ -165,11 +165,11 @@ Public Class FFH_Summary
 
         'Sonderbehandlung GUID_Ort je nach DBMS
         Select Case _App.Database.DBMS
-            Case eDBMS.SQLServer
+            Case eDBMS.eSQLServer
                 strSQL.Append("MIN(GUID_Ort) AS GUID_Ort, ")
-            Case eDBMS.Oracle
+            Case eDBMS.eOracle
                 strSQL.Append("MIN(GUID_Ort) AS GUID_Ort, ")
-            Case eDBMS.ODBC_MSAccess
+            Case eDBMS.eAccess
                 ' Each supported DBMS needs a case in all of these Select Case blocks; a value
                 ' with no case adds nothing, and the statement is left without GUID_Ort or its
                 ' filter condition.
@@ -182,11 +182,11 @@ Public Class FFH_Summary
 
         'Sonderbehandlung Flag_Deleted für die SQL_Abfrage je nach DBMS
         Select Case _App.Database.DBMS
-            Case eDBMS.SQLServer
+            Case eDBMS.eSQLServer
                 strSQL.Append("ISNULL(tblFFHKBS.Flag_Deleted,0)=0 AND ")
-            Case eDBMS.Oracle
+            Case eDBMS.eOracle
                 strSQL.Append("NVL(tblFFHKBS.Flag_Deleted,0)=0 AND ")
-            Case eDBMS.ODBC_MSAccess
+            Case eDBMS.eAccess
                 strSQL.Append("COALESCE(tblFFHKBS.Flag_Deleted,0)=0 AND ")
         End Select
 
@@ -194,16 +194,16 @@ Public Class FFH_Summary
         strSQL.Append("NOT tblFFHBewertung.ID_KBS IN (" & _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.BewertungFFH) & "," & _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.BewertungFFHZusammenfassend) & "," & _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.BewertungPhysiognomischStruktureller) & "," & _App.NetObjects.Functions.GetIDKBS(eKBSGruppe.BewertungVorkommensarealText) & ") ")
         'nur datenbesetzte Felder auswählen
         Select Case _App.Database.DBMS
-            Case eDBMS.SQLServer
+            Case eDBMS.eSQLServer
                 strSQL.Append("AND (ISNULL(Bewertung,0) > 0 OR ISNULL(Bewertung_Gutachterlich,0) > 0 OR ISNULL(Wert_String,'') <> '' OR ISNULL(CAST(Wert AS VARCHAR(MAX)),'') <> ''  OR ISNULL(Wert_Long,-1) <> -1 OR ISNULL(Wert_Double,-1) <> -1) ")
-            Case eDBMS.Oracle
+            Case eDBMS.eOracle
                 strSQL.Append("AND (NVL(Bewertung,0) > 0 OR NVL(Bewertung_Gutachterlich,0) > 0 OR Wert_String IS NOT NULL OR DBMS_LOB.GETLENGTH(Wert) > 0 OR NVL(Wert_Long,-1) <> -1 OR NVL(Wert_Double,-1) <> -1) ")
-            Case eDBMS.ODBC_MSAccess
+            Case eDBMS.eAccess
                 strSQL.Append("AND (COALESCE(Bewertung,0) > 0 OR COALESCE(Bewertung_Gutachterlich,0) > 0 OR COALESCE(Wert_String,'') <> '' OR COALESCE(Wert,'') <> '' OR COALESCE(Wert_Long,-1) <> -1 OR COALESCE(Wert_Double,-1) <> -1) ")
         End Select
 
         Select Case Mode
-            Case eFFHMode.Vegetation
+            Case eFFHMode.FFHMonitoring
                 strSQL.Append("AND tblFFHBewertung.GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp IN (44))")
             Case Else
                 strSQL.Append("AND tblFFHBewertung.GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp IN (12))")

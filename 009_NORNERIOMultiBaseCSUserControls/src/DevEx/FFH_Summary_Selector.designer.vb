@@ -71,7 +71,7 @@ Partial Class FFH_Summary_Selector
     Me.txtArt.Name = "txtArt"
     Me.txtArt.Size = New System.Drawing.Size(361, 22)
     Me.txtArt.TabIndex = 0
-    Me.txtArt.Type = Standard.Controls.DevEx.FilterTextBox.eType.Numerisch
+    Me.txtArt.Type = Standard.Controls.DevEx.FilterTextBox.eType.DropDown
     Me.txtArt.Value = ""
     '
     'cboJahr
@@ -83,7 +83,7 @@ Partial Class FFH_Summary_Selector
     Me.cboJahr.Name = "cboJahr"
     Me.cboJahr.Size = New System.Drawing.Size(361, 22)
     Me.cboJahr.TabIndex = 1
-    Me.cboJahr.Type = Standard.Controls.DevEx.Eingabe.eType.Combobox
+    Me.cboJahr.Type = Standard.Controls.DevEx.Eingabe.eType.DropDown
     Me.cboJahr.Value = ""
     '
     'cboModus
@@ -95,7 +95,7 @@ Partial Class FFH_Summary_Selector
     Me.cboModus.Name = "cboModus"
     Me.cboModus.Size = New System.Drawing.Size(361, 22)
     Me.cboModus.TabIndex = 2
-    Me.cboModus.Type = Standard.Controls.DevEx.Eingabe.eType.Combobox
+    Me.cboModus.Type = Standard.Controls.DevEx.Eingabe.eType.DropDown
     Me.cboModus.Value = ""
     '
     'cmdStart

@@ -23,12 +23,12 @@ Public Class FFH_Summary_Selector
 
   Public ReadOnly Property Mode As clsEnums.eFFHMode
     Get
-      If Standard.BaseClasses.clsGlobalFunctions.IsNumber(cboModus.Value) AndAlso CInt(cboModus.Value) = clsEnums.eFFHMode.Managementphase Then
-        Return clsEnums.eFFHMode.Managementphase
+      If Standard.BaseClasses.clsGlobalFunctions.IsNumber(cboModus.Value) AndAlso CInt(cboModus.Value) = clsEnums.eFFHMode.FFHManagement Then
+        Return clsEnums.eFFHMode.FFHManagement
       End If
 
       ' Jeder Wert außer Managementphase, auch ein leerer, gilt als Monitoring.
-      Return clsEnums.eFFHMode.Monitoring
+      Return clsEnums.eFFHMode.FFHMonitoring
     End Get
   End Property
 
@@ -101,9 +101,9 @@ Public Class FFH_Summary_Selector
     With cboModus
       .Clear()
       .IsSorted = False
-      .AddItem(CInt(clsEnums.eFFHMode.Monitoring), "FFH-Monitoring", "")
-      .AddItem(CInt(clsEnums.eFFHMode.Managementphase), "FFH-Managementplanung", "")
-      .Value = clsEnums.eFFHMode.Monitoring
+      .AddItem(CInt(clsEnums.eFFHMode.FFHMonitoring), "FFH-Monitoring", "")
+      .AddItem(CInt(clsEnums.eFFHMode.FFHManagement), "FFH-Managementplanung", "")
+      .Value = clsEnums.eFFHMode.FFHMonitoring
     End With
   End Sub
 
@@ -124,7 +124,7 @@ Public Class FFH_Summary_Selector
         cols.Add(sColText)
 
         With txtArt
-          .Type = Standard.Controls.DevEx.FilterTextBox.eType.List
+          .Type = Standard.Controls.DevEx.FilterTextBox.eType.DropDownList
           .OwnerForm = Me.ParentForm
 
           .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFHArt, True), sColText, _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFHArt), cols)

@@ -65,7 +65,7 @@ Partial Class FileManager
         Me.GridGroupingControl.AllowUserResizeRows = False
         Me.GridGroupingControl.AppTitle = ""
         Me.GridGroupingControl.ColumnMinWidth = 100
-        Me.GridGroupingControl.FilterBarModus = NORNERIO.Standard.Controls.DevEx.GridEx.eFilterBarModus.Wie_Excel
+        Me.GridGroupingControl.FilterBarModus = NORNERIO.Standard.Controls.DevEx.GridEx.eFilterBarModus.DropDown
         Me.GridGroupingControl.InternContextmenuOnHeaders_Enabled = False
         Me.GridGroupingControl.InternContextmenuOnHeaders_ShowColumnSchema = False
         Me.GridGroupingControl.InternContextmenuOnHeaders_ShowColumnSelector = False
@@ -103,7 +103,7 @@ Partial Class FileManager
         Me.SimpleFilterBar.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.SimpleFilterBar.AutoStartSearch = True
         Me.SimpleFilterBar.BindingSourceAdditionalFilter = ""
-        Me.SimpleFilterBar.DBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access
+        Me.SimpleFilterBar.DBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess
         Me.SimpleFilterBar.FilterText = ""
         Me.SimpleFilterBar.HeaderDescription = ""
         Me.SimpleFilterBar.HeaderIcon = Nothing
@@ -114,7 +114,7 @@ Partial Class FileManager
         Me.SimpleFilterBar.ShowFieldSelector = True
         Me.SimpleFilterBar.Size = New System.Drawing.Size(725, 110)
         Me.SimpleFilterBar.TabIndex = 1
-        Me.SimpleFilterBar.WildCardModus = NORNERIO.Standard.Controls.DevEx.SimpleFilterBar.eWildCardModus.Enthält
+        Me.SimpleFilterBar.WildCardModus = NORNERIO.Standard.Controls.DevEx.SimpleFilterBar.eWildCardModus.VornUndHinten
         '
         'picVorschau
         '

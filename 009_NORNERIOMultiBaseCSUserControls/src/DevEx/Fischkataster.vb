@@ -424,7 +424,7 @@ Partial Public Class Fischkataster
       End If
       ' Access uses IN, other systems use "=". Both pick the single row holding the extreme ID.
       Select Case _App.Database.DBMS
-         Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access
+         Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess
             Return clsGlobalFunctions.NZ(_App.NetObjects.Access.ExecuteScalar(_App.Database.OLEDBConnection, "SELECT GUID_Aufnahme FROM tblAufnahme WHERE ID_Aufnahme IN (SELECT MIN(ID_Aufnahme) FROM tblAufnahme WHERE " & Where & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString
          Case Else
             Return clsGlobalFunctions.NZ(_App.NetObjects.Access.ExecuteScalar(_App.Database.OLEDBConnection, "SELECT GUID_Aufnahme FROM tblAufnahme WHERE ID_Aufnahme=(SELECT MIN(ID_Aufnahme) FROM tblAufnahme WHERE " & Where & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString
@@ -439,7 +439,7 @@ Partial Public Class Fischkataster
          Where = "ID_Aufnahmetyp=" & clsEnums.eAddInType.FischkatasterBeobachtung & " AND GUID_Ort=" & clsGlobalFunctions.FormatGUID(GUID_Ort, _App.Database.OLEDBConnection, ",", True)
       End If
       Select Case _App.Database.DBMS
-         Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access
+         Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess
             Return clsGlobalFunctions.NZ(_App.NetObjects.Access.ExecuteScalar(_App.Database.OLEDBConnection, "SELECT GUID_Aufnahme FROM tblAufnahme WHERE ID_Aufnahme IN (SELECT MAX(ID_Aufnahme) FROM tblAufnahme WHERE " & Where & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString
          Case Else
             Return clsGlobalFunctions.NZ(_App.NetObjects.Access.ExecuteScalar(_App.Database.OLEDBConnection, "SELECT GUID_Aufnahme FROM tblAufnahme WHERE ID_Aufnahme=(SELECT MAX(ID_Aufnahme) FROM tblAufnahme WHERE " & Where & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString
@@ -454,7 +454,7 @@ Partial Public Class Fischkataster
          Where = "ID_Aufnahmetyp=" & clsEnums.eAddInType.FischkatasterBeobachtung & " AND GUID_Ort=" & clsGlobalFunctions.FormatGUID(GUID_Ort, _App.Database.OLEDBConnection, ",", True)
       End If
       Select Case _App.Database.DBMS
-         Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access
+         Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess
             'Kleinste ID nach der aktuellen Aufnahme
             Dim Result As String = clsGlobalFunctions.NZ(_App.NetObjects.Access.ExecuteScalar(_App.Database.OLEDBConnection, "SELECT GUID_Aufnahme FROM tblAufnahme WHERE ID_Aufnahme IN " & _
                                                                              "(SELECT MIN(ID_Aufnahme) FROM tblAufnahme WHERE ID_Aufnahme > " & _
@@ -491,7 +491,7 @@ Partial Public Class Fischkataster
          Where = "ID_Aufnahmetyp=" & clsEnums.eAddInType.FischkatasterBeobachtung & " AND GUID_Ort=" & clsGlobalFunctions.FormatGUID(GUID_Ort, _App.Database.OLEDBConnection, ",", True)
       End If
       Select Case _App.Database.DBMS
-         Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access
+         Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess
             'Größte ID vor der aktuellen Aufnahme
             Dim Result As String = clsGlobalFunctions.NZ(_App.NetObjects.Access.ExecuteScalar(_App.Database.OLEDBConnection, "SELECT GUID_Aufnahme FROM tblAufnahme WHERE ID_Aufnahme IN " & _
                                                                              "(SELECT MAX(ID_Aufnahme) FROM tblAufnahme WHERE ID_Aufnahme < " & _

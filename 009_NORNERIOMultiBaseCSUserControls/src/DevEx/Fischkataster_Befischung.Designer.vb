@@ -122,7 +122,7 @@ Partial Class Fischkataster_Befischung
         Me.txtBefischer.ButtonToolTip = "Befischer auswählen"
         Me.txtBefischer.Name = "txtBefischer"
         Me.txtBefischer.TabIndex = 1
-        Me.txtBefischer.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Combobox
+        Me.txtBefischer.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtWeitereBefischer
         '
@@ -152,7 +152,7 @@ Partial Class Fischkataster_Befischung
         Me.txtStromart.ButtonToolTip = "Stromart auswählen"
         Me.txtStromart.Name = "txtStromart"
         Me.txtStromart.TabIndex = 4
-        Me.txtStromart.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Combobox
+        Me.txtStromart.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtFangeffektivitaet
         '
@@ -173,7 +173,7 @@ Partial Class Fischkataster_Befischung
         Me.txtErfassungstyp.ButtonToolTip = "Erfassungstyp auswählen"
         Me.txtErfassungstyp.Name = "txtErfassungstyp"
         Me.txtErfassungstyp.TabIndex = 6
-        Me.txtErfassungstyp.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Combobox
+        Me.txtErfassungstyp.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtBemerkungen
         '

@@ -100,7 +100,7 @@ Partial Class Fischkataster_Beobachtungswerte
         Me.txtToleranz.ButtonToolTip = "Toleranz auswählen"
         Me.txtToleranz.Name = "txtToleranz"
         Me.txtToleranz.TabIndex = 0
-        Me.txtToleranz.Type = Standard.Controls.DevEx.FilterTextBox.eType.Combobox
+        Me.txtToleranz.Type = Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtNachweistyp
         '
@@ -110,7 +110,7 @@ Partial Class Fischkataster_Beobachtungswerte
         Me.txtNachweistyp.ButtonToolTip = "Nachweistyp auswählen"
         Me.txtNachweistyp.Name = "txtNachweistyp"
         Me.txtNachweistyp.TabIndex = 1
-        Me.txtNachweistyp.Type = Standard.Controls.DevEx.FilterTextBox.eType.Combobox
+        Me.txtNachweistyp.Type = Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtHerkunft
         '
@@ -120,7 +120,7 @@ Partial Class Fischkataster_Beobachtungswerte
         Me.txtHerkunft.ButtonToolTip = "Herkunft auswählen"
         Me.txtHerkunft.Name = "txtHerkunft"
         Me.txtHerkunft.TabIndex = 2
-        Me.txtHerkunft.Type = Standard.Controls.DevEx.FilterTextBox.eType.Combobox
+        Me.txtHerkunft.Type = Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtHerausgabe
         '
@@ -130,7 +130,7 @@ Partial Class Fischkataster_Beobachtungswerte
         Me.txtHerausgabe.ButtonToolTip = "Herausgabegenauigkeit auswählen"
         Me.txtHerausgabe.Name = "txtHerausgabe"
         Me.txtHerausgabe.TabIndex = 3
-        Me.txtHerausgabe.Type = Standard.Controls.DevEx.FilterTextBox.eType.Combobox
+        Me.txtHerausgabe.Type = Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtVerwendung
         '
@@ -141,7 +141,7 @@ Partial Class Fischkataster_Beobachtungswerte
         Me.txtVerwendung.ButtonToolTip = "Verwendung auswählen"
         Me.txtVerwendung.Name = "txtVerwendung"
         Me.txtVerwendung.TabIndex = 4
-        Me.txtVerwendung.Type = Standard.Controls.DevEx.FilterTextBox.eType.Combobox
+        Me.txtVerwendung.Type = Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'Root
         '

@@ -54,7 +54,7 @@ Partial Class Fischkataster_Fangprotokoll
         Me.GridGroupingDaten.AllowUserResizeRows = False
         Me.GridGroupingDaten.AppTitle = ""
         Me.GridGroupingDaten.ColumnMinWidth = 100
-        Me.GridGroupingDaten.FilterBarModus = NORNERIO.Standard.Controls.DevEx.GridEx.eFilterBarModus.Farbig
+        Me.GridGroupingDaten.FilterBarModus = NORNERIO.Standard.Controls.DevEx.GridEx.eFilterBarModus.Extended
         Me.GridGroupingDaten.InternContextmenuOnHeaders_Enabled = False
         Me.GridGroupingDaten.InternContextmenuOnHeaders_ShowColumnSchema = False
         Me.GridGroupingDaten.InternContextmenuOnHeaders_ShowColumnSelector = False

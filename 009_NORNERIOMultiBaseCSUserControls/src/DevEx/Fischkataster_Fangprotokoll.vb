@@ -593,16 +593,16 @@ Public Class Fischkataster_Fangprotokoll
         Select Case Kopfschaltflaechen.KennungVon(e)
 
             Case cKnopf_BeobachtungAdd
-                RaiseEvent AddBeobachtungClick(False, False, IsBeifang:=False, ID_Kategorie:=eKategorie.Fisch)
+                RaiseEvent AddBeobachtungClick(False, False, IsBeifang:=False, ID_Kategorie:=eKategorie.Fische)
 
             Case cKnopf_BeobachtungAddNegativ
-                RaiseEvent AddBeobachtungClick(True, False, IsBeifang:=False, ID_Kategorie:=eKategorie.Fisch)
+                RaiseEvent AddBeobachtungClick(True, False, IsBeifang:=False, ID_Kategorie:=eKategorie.Fische)
 
             Case cKnopf_BeobachtungAddNichtKartiert
-                RaiseEvent AddBeobachtungClick(False, True, IsBeifang:=False, ID_Kategorie:=eKategorie.Fisch)
+                RaiseEvent AddBeobachtungClick(False, True, IsBeifang:=False, ID_Kategorie:=eKategorie.Fische)
 
             Case cKnopf_BeobachtungAddBeifangFische
-                RaiseEvent AddBeobachtungClick(False, False, IsBeifang:=True, ID_Kategorie:=eKategorie.Fisch)
+                RaiseEvent AddBeobachtungClick(False, False, IsBeifang:=True, ID_Kategorie:=eKategorie.Fische)
 
             Case cKnopf_BeobachtungAddBeifangWirbellose
                 RaiseEvent AddBeobachtungClick(False, False, IsBeifang:=True, ID_Kategorie:=eKategorie.Wirbellose)

@@ -88,7 +88,7 @@ Partial Class Fischkataster_Genehmigung
         Me.txtObereFischereibehoerde.ButtonToolTip = "Obere Fischereibehörde auswählen"
         Me.txtObereFischereibehoerde.Name = "txtObereFischereibehoerde"
         Me.txtObereFischereibehoerde.TabIndex = 0
-        Me.txtObereFischereibehoerde.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Combo
+        Me.txtObereFischereibehoerde.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtDatumGenehmigung
         '
@@ -128,7 +128,7 @@ Partial Class Fischkataster_Genehmigung
         Me.txtAnlass.ButtonToolTip = "Projekt/Anlass auswählen"
         Me.txtAnlass.Name = "txtAnlass"
         Me.txtAnlass.TabIndex = 3
-        Me.txtAnlass.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Combo
+        Me.txtAnlass.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtAnlassSonstiges
         '

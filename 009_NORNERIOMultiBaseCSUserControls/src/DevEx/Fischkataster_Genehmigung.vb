@@ -178,7 +178,7 @@ Public Class Fischkataster_Genehmigung
     End Sub
 
     Public Sub FokusErstesFeld()
-        txtObereFischereibehoerde.FocusEditor()
+        txtObereFischereibehoerde.Focus()
     End Sub
 
     Protected Overrides Sub ApplyLayoutZeilen()

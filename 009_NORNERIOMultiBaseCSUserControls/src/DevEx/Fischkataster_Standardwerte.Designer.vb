@@ -84,7 +84,7 @@ Partial Class Fischkataster_Standardwerte
         Me.txtBefischer.AccessibleRole = System.Windows.Forms.AccessibleRole.DropList
         Me.txtBefischer.Name = "txtBefischer"
         Me.txtBefischer.TabIndex = 0
-        Me.txtBefischer.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Combo
+        Me.txtBefischer.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtErfassungstyp
         '
@@ -93,7 +93,7 @@ Partial Class Fischkataster_Standardwerte
         Me.txtErfassungstyp.AccessibleRole = System.Windows.Forms.AccessibleRole.DropList
         Me.txtErfassungstyp.Name = "txtErfassungstyp"
         Me.txtErfassungstyp.TabIndex = 1
-        Me.txtErfassungstyp.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Combo
+        Me.txtErfassungstyp.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtGeraet
         '
@@ -112,7 +112,7 @@ Partial Class Fischkataster_Standardwerte
         Me.txtHerausgabe.AccessibleRole = System.Windows.Forms.AccessibleRole.DropList
         Me.txtHerausgabe.Name = "txtHerausgabe"
         Me.txtHerausgabe.TabIndex = 3
-        Me.txtHerausgabe.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Combo
+        Me.txtHerausgabe.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtHerkunft
         '
@@ -121,7 +121,7 @@ Partial Class Fischkataster_Standardwerte
         Me.txtHerkunft.AccessibleRole = System.Windows.Forms.AccessibleRole.DropList
         Me.txtHerkunft.Name = "txtHerkunft"
         Me.txtHerkunft.TabIndex = 4
-        Me.txtHerkunft.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Combo
+        Me.txtHerkunft.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtNachweistyp
         '
@@ -130,7 +130,7 @@ Partial Class Fischkataster_Standardwerte
         Me.txtNachweistyp.AccessibleRole = System.Windows.Forms.AccessibleRole.DropList
         Me.txtNachweistyp.Name = "txtNachweistyp"
         Me.txtNachweistyp.TabIndex = 5
-        Me.txtNachweistyp.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Combo
+        Me.txtNachweistyp.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtVerwendung
         '
@@ -139,7 +139,7 @@ Partial Class Fischkataster_Standardwerte
         Me.txtVerwendung.AccessibleRole = System.Windows.Forms.AccessibleRole.DropList
         Me.txtVerwendung.Name = "txtVerwendung"
         Me.txtVerwendung.TabIndex = 6
-        Me.txtVerwendung.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Combo
+        Me.txtVerwendung.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'Root
         '

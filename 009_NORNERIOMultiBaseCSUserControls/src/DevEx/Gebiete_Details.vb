@@ -924,7 +924,7 @@ Public Class Gebiete_Details
             column.Width = If(column.VisibleIndex = 0, 40, 60)
         Next
 
-        clsFunctions.SetGridViewFont(viewShapeData, Application.Optionen.ViewSettings.ListItemSize, Application.Optionen.ViewSettings.ListItemFont)
+        NORNERIO.Standard.Controls.clsFunctions.SetGridViewFont(viewShapeData, Application.Optionen.ViewSettings.ListItemSize, Application.Optionen.ViewSettings.ListItemFont)
     End Sub
 
     ''' <summary>

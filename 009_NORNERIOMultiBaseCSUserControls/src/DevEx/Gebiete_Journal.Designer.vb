@@ -50,7 +50,7 @@ Partial Class Gebiete_Journal
         Me.DataGrid_Journal.AccessibleDescription = "Zeigt die Einträge zur Dokumentation des Ortes."
         Me.DataGrid_Journal.AccessibleName = "Dokumentation"
         Me.DataGrid_Journal.ColumnMinWidth = 100
-        Me.DataGrid_Journal.FilterBarModus = NORNERIO.Standard.Controls.DevEx.GridEx.eFilterBarModus.ToolRunnerAndFilterButtons
+        Me.DataGrid_Journal.FilterBarModus = NORNERIO.Standard.Controls.DevEx.GridEx.eFilterBarModus.Extended
         Me.DataGrid_Journal.Location = New System.Drawing.Point(2, 22)
         Me.DataGrid_Journal.MaxRowsFilterBar = 50000
         Me.DataGrid_Journal.MultiSelect = True

@@ -17,7 +17,7 @@ Public Class Gebiete_Journal
     Private Const cRegistryName As String = "UserControls.Gebiete_Journal"
 
     Private _App As clsApplication = Nothing
-    Private _ID_JournalTyp As clsEnums.eOrtJournalType = clsEnums.eOrtJournalType.Gefaehrdungen
+    Private _ID_JournalTyp As clsEnums.eOrtJournalType = clsEnums.eOrtJournalType.Gefaehrung
     Private _IsToolbarVisible As Boolean = True
 
     ''' <summary>
@@ -62,11 +62,11 @@ Public Class Gebiete_Journal
             _ID_JournalTyp = value
             ' Any other enum value leaves the previous title in place.
             Select Case _ID_JournalTyp
-                Case clsEnums.eOrtJournalType.Gefaehrdungen
+                Case clsEnums.eOrtJournalType.Gefaehrung
                     Root.Text = "Gefährdungen"
-                Case clsEnums.eOrtJournalType.Konflikte
+                Case clsEnums.eOrtJournalType.Konflikt
                     Root.Text = "Konflikte"
-                Case clsEnums.eOrtJournalType.Massnahmen
+                Case clsEnums.eOrtJournalType.Massnahme
                     Root.Text = "Maßnahmen"
             End Select
             HinweiseSetzen()
@@ -147,8 +147,8 @@ Public Class Gebiete_Journal
         Dim tRes As Standard.RessourcenFiles.clsRessourcen = _App.NetObjects.RessourcenFiles
         Kopfschaltflaechen.Anlegen(Root, tRes.GetImage(Add_16x16), "Neuen Eintrag hinzufügen", cKnopf_Add)
         Kopfschaltflaechen.Anlegen(Root, tRes.GetImage(Edit_16x16), "Ausgewählten Eintrag bearbeiten", cKnopf_Edit)
-        Kopfschaltflaechen.Anlegen(Root, tRes.GetImage(Delete_16x16), "Ausgewählte Einträge löschen", cKnopf_Delete)
-        Kopfschaltflaechen.Anlegen(Root, tRes.GetImage(TableExport_16x16), "Daten als Excel-Datei exportieren", cKnopf_Export)
+        Kopfschaltflaechen.Anlegen(Root, tRes.GetImage(Standard.RessourcenFiles.eIcons16.Delete), "Ausgewählte Einträge löschen", cKnopf_Delete)
+        Kopfschaltflaechen.Anlegen(Root, tRes.GetImage(Standard.RessourcenFiles.eIcons16.Export), "Daten als Excel-Datei exportieren", cKnopf_Export)
         HinweiseSetzen()
     End Sub
 
@@ -156,10 +156,10 @@ Public Class Gebiete_Journal
         Dim tEinschreibung As String
         Dim tEinschreibungMehrzahl As String
         Select Case Me._ID_JournalTyp
-            Case clsEnums.eOrtJournalType.Konflikte
+            Case clsEnums.eOrtJournalType.Konflikt
                 tEinschreibung = "Konflikt"
                 tEinschreibungMehrzahl = "Konflikt(e)"
-            Case clsEnums.eOrtJournalType.Massnahmen
+            Case clsEnums.eOrtJournalType.Massnahme
                 tEinschreibung = "Maßnahme"
                 tEinschreibungMehrzahl = "Maßnahme(n)"
             ' Any other type gets the hazard wording.
@@ -196,7 +196,7 @@ Public Class Gebiete_Journal
             .RegistryType = ID_JournalTyp
             .IsReadOnly = True
             .IsUseAutoColumnWidths = True
-            .BreiteAusfuellen = GridEx.eBreiteAusfuellen.BreiteAnInhaltAnpassen
+            .BreiteAusfuellen = GridEx.eBreiteAusfuellen.Nie
             .AllowUserResizeRows = False
             .InternContextmenuOnHeaders_Enabled = True
             .InternContextmenuOnHeaders_ShowColumnSelector = True
@@ -282,11 +282,11 @@ Public Class Gebiete_Journal
         End With
 
         Select Case ID_JournalTyp
-            Case clsEnums.eOrtJournalType.Gefaehrdungen
+            Case clsEnums.eOrtJournalType.Gefaehrung
                 DataGrid_Journal.SetDataSource(Ort.Gefaehrdungen(False).Tables(0), False, True)
-            Case clsEnums.eOrtJournalType.Konflikte
+            Case clsEnums.eOrtJournalType.Konflikt
                 DataGrid_Journal.SetDataSource(Ort.Konflikte(False).Tables(0), False, True)
-            Case clsEnums.eOrtJournalType.Massnahmen
+            Case clsEnums.eOrtJournalType.Massnahme
                 DataGrid_Journal.SetDataSource(Ort.Massnahmen(False).Tables(0), False, True)
         End Select
         DataGrid_Journal.EndUpdate(True)
@@ -434,7 +434,7 @@ Public Class Gebiete_Journal
         _MenuHelfer.Eintrag(cCMenu_Edit).Enabled = DataGrid_Journal.AnzahlAusgewaehlt = 1
         _MenuHelfer.Eintrag(cCMenu_Delete).Enabled = CanEdit AndAlso DataGrid_Journal.AnzahlAusgewaehlt > 0
         Select Case ID_JournalTyp
-            Case clsEnums.eOrtJournalType.Gefaehrdungen
+            Case clsEnums.eOrtJournalType.Gefaehrung
                 _MenuHelfer.Eintrag(cCMenu_AddNew).Caption = "Gefährdung hinzufügen"
                 _MenuHelfer.Eintrag(cCMenu_Delete).Caption = "Gefährdung(en) löschen"
 
@@ -445,7 +445,7 @@ Public Class Gebiete_Journal
                 Else
                     _MenuHelfer.Eintrag(cCMenu_Edit).Caption = "Gefährdung bearbeiten"
                 End If
-            Case clsEnums.eOrtJournalType.Konflikte
+            Case clsEnums.eOrtJournalType.Konflikt
                 _MenuHelfer.Eintrag(cCMenu_AddNew).Caption = "Konflikt hinzufügen"
                 _MenuHelfer.Eintrag(cCMenu_Delete).Caption = "Konflikt(e) löschen"
 
@@ -454,7 +454,7 @@ Public Class Gebiete_Journal
                 Else
                     _MenuHelfer.Eintrag(cCMenu_Edit).Caption = "Konflikt bearbeiten"
                 End If
-            Case clsEnums.eOrtJournalType.Massnahmen
+            Case clsEnums.eOrtJournalType.Massnahme
                 _MenuHelfer.Eintrag(cCMenu_AddNew).Caption = "Maßnahme hinzufügen"
                 _MenuHelfer.Eintrag(cCMenu_Delete).Caption = "Maßnahme(n) löschen"
                 If Not CanEdit Then
@@ -472,17 +472,17 @@ Public Class Gebiete_Journal
         If DataGrid_Journal.AnzahlZeilen = 0 Then Exit Sub
 
         Select Case ID_JournalTyp
-            Case clsEnums.eOrtJournalType.Gefaehrdungen
+            Case clsEnums.eOrtJournalType.Gefaehrung
                 tJournalName = "Gefährdungen"
                 ' Each journal type remembers its own last export file. Filter index 1 preselects
                 ' .xlsx.
                 tFilename = _App.ShowSaveFileDialog("Daten speichern", cRegistryName, "LastJournalExportXLSFileGefaehrdungen", "Microsoft Excel-Dateien (*.xlsx)|*.xlsx|OpenDocument Spreadsheet (*.ods)|*.ods",
                                                     1, ".xlsx", "Gefährdungen.xlsx")
-            Case clsEnums.eOrtJournalType.Konflikte
+            Case clsEnums.eOrtJournalType.Konflikt
                 tJournalName = "Konflikte"
                 tFilename = _App.ShowSaveFileDialog("Daten speichern", cRegistryName, "LastJournalExportXLSFileKonflikte", "Microsoft Excel-Dateien (*.xlsx)|*.xlsx|OpenDocument Spreadsheet (*.ods)|*.ods",
                                                     1, ".xlsx", "Konflikte.xlsx")
-            Case clsEnums.eOrtJournalType.Massnahmen
+            Case clsEnums.eOrtJournalType.Massnahme
                 tJournalName = "Maßnahmen"
                 tFilename = _App.ShowSaveFileDialog("Daten speichern", cRegistryName, "LastJournalExportXLSFileMassnahmen", "Microsoft Excel-Dateien (*.xlsx)|*.xlsx|OpenDocument Spreadsheet (*.ods)|*.ods",
                                                     1, ".xlsx", "Maßnahmen.xlsx")

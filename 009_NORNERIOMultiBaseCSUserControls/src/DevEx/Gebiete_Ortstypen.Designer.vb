@@ -52,7 +52,7 @@ Partial Class Gebiete_Ortstypen
         DataGrid_Ortstypen.AccessibleDescription = "Zeigt die dem Ort zugeordneten Ortstypen."
         DataGrid_Ortstypen.AccessibleName = "Ortstypen"
         DataGrid_Ortstypen.ColumnMinWidth = 100
-        DataGrid_Ortstypen.FilterBarModus = Standard.Controls.DevEx.GridEx.eFilterBarModus.FiltereSichtbareDaten
+        DataGrid_Ortstypen.FilterBarModus = Standard.Controls.DevEx.GridEx.eFilterBarModus.WennSichtbar
         DataGrid_Ortstypen.Location = New Point(2, 22)
         DataGrid_Ortstypen.MaxRowsFilterBar = 50000
         DataGrid_Ortstypen.MultiSelect = True

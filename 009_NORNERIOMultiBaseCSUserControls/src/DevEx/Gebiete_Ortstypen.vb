@@ -63,7 +63,7 @@ Public Class Gebiete_Ortstypen
             ' A place with an empty GUID has not been saved yet and cannot be edited.
             If Ort Is Nothing Then Return False
             If Standard.Components.clsGlobalFunctions.GUID_Empty(Ort.GUID_Ort) Then Return False
-            Return Ort.CanEdit
+            Return Ort.CanEdit("")
         End Get
     End Property
 
@@ -127,7 +127,7 @@ Public Class Gebiete_Ortstypen
         If _Ort Is Nothing Then Return
 
         With DataGrid_Ortstypen
-            .BreiteAusfuellen = Standard.Controls.DevEx.GridEx.eBreiteAusfuellen.Behutsam
+            .BreiteAusfuellen = Standard.Controls.DevEx.GridEx.eBreiteAusfuellen.BeiEinerSpalte
             .AllowUserEditColumnPositions = False
             .AllowUserResizeColumns = False
             .AllowUserResizeRows = False
@@ -197,7 +197,7 @@ Public Class Gebiete_Ortstypen
             With FS
                 sb.Append("SELECT ID_Ortstyp AS 'ID_Ortstyp', Ortstyp AS 'Ortstyp' FROM tblOrtstyp WHERE Flag_Visible=1 ")
                 Select Case _App.Version.AppEdition
-                    Case clsEnums.eAppEdition.Vogeldaten
+                    Case clsEnums.eAppEdition.BirdBase
                         ' In this edition only 28 and 29 are offered. If the user also lacks the
                         ' right checked above, those IDs are excluded as well and the list comes
                         ' up empty.

@@ -50,7 +50,7 @@ Partial Class Gebiete_Regionen
         Me.DataGrid_Regionen.AccessibleDescription = "Zeigt die dem Ort zugeordneten räumlichen Einheiten."
         Me.DataGrid_Regionen.AccessibleName = "Räumliche Einheiten"
         Me.DataGrid_Regionen.ColumnMinWidth = 100
-        Me.DataGrid_Regionen.FilterBarModus = NORNERIO.Standard.Controls.DevEx.GridEx.eFilterBarModus.BestFit
+        Me.DataGrid_Regionen.FilterBarModus = NORNERIO.Standard.Controls.DevEx.GridEx.eFilterBarModus.Simple
         Me.DataGrid_Regionen.Location = New System.Drawing.Point(2, 22)
         Me.DataGrid_Regionen.MaxRowsFilterBar = 50000
         Me.DataGrid_Regionen.MultiSelect = True

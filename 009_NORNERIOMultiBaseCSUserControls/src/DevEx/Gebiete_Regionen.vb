@@ -48,11 +48,11 @@ Public Class Gebiete_Regionen
     ''' </summary>
     Private ReadOnly Property SearchRegionen As frmSearchRegion
         Get
-            If _App.Objects.Exists(BaseClasses.clsApplication_Objects.eObjects.Search_Orte_Region) = False Then
+            If _App.Objects.Exists(BaseClasses.clsApplication_Objects.eObjects.SearchRegion) = False Then
                 Dim neuList As New frmSearchRegion(_App)
-                _App.Objects.AddObject(BaseClasses.clsApplication_Objects.eObjects.Search_Orte_Region, neuList)
+                _App.Objects.AddObject(BaseClasses.clsApplication_Objects.eObjects.SearchRegion, neuList)
             End If
-            Return CType(_App.Objects.GetObject(BaseClasses.clsApplication_Objects.eObjects.Search_Orte_Region), frmSearchRegion)
+            Return CType(_App.Objects.GetObject(BaseClasses.clsApplication_Objects.eObjects.SearchRegion), frmSearchRegion)
         End Get
     End Property
 
@@ -261,7 +261,7 @@ Public Class Gebiete_Regionen
 
             .AllowUserEditColumnPositions = True
             .AllowUserResizeColumns = True
-            .BreiteAusfuellen = Standard.Controls.DevEx.GridEx.eBreiteAusfuellen.Zeilen
+            .BreiteAusfuellen = Standard.Controls.DevEx.GridEx.eBreiteAusfuellen.Immer
 
             ' Kontextmenüs auf Kopfzeile erlauben
             .InternContextmenuOnHeaders_Enabled = True
@@ -291,8 +291,8 @@ Public Class Gebiete_Regionen
 
             .IsReadOnly = True
             .IsCanEditCell = False
-            .BildlaufSenkrecht = Standard.Controls.DevEx.GridEx.eBildlauf.AutoAusblenden
-            .BildlaufWaagerecht = Standard.Controls.DevEx.GridEx.eBildlauf.AutoAusblenden
+            .BildlaufSenkrecht = Standard.Controls.DevEx.GridEx.eBildlauf.BeiBedarf
+            .BildlaufWaagerecht = Standard.Controls.DevEx.GridEx.eBildlauf.BeiBedarf
 
             .ListItemSize = _App.Optionen.ViewSettings.ListItemSize
             .ListItemFont = _App.Optionen.ViewSettings.ListItemFont

@@ -75,15 +75,15 @@ Public Class Gebiete_ShapeData
 
         With DataGrid_ShapeData
 
-            .BreiteAusfuellen = GridEx.eBreiteAusfuellen.Spalte_mit_Text
+            .BreiteAusfuellen = GridEx.eBreiteAusfuellen.Immer
             .AllowUserEditColumnPositions = False
             .AllowUserResizeColumns = False
             .AllowUserResizeRows = False
             .ShowRowHeaders = False
             .IsReadOnly = True
             .IsCanEditCell = False
-            .ListItemSize = _App.Optionen.ViewSettings.ListItemSize
-            .ListItemFont = _App.Optionen.ViewSettings.ListItemFont
+            .ListItemSize = CType(_App.Optionen.ViewSettings.ListItemSize, GridEx.eListItemSize)
+            .ListItemFont = CType(_App.Optionen.ViewSettings.ListItemFont, GridEx.eListItemFont)
 
             .SetDataSource(_DataTable_ShapeData, False, False)
 

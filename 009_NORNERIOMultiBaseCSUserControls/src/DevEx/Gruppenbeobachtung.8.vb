@@ -38,7 +38,7 @@ Partial Public Class Gruppenbeobachtung
                 FilterList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblPersonData_Beobachter))
 
                 With txtBeobachter
-                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Combo
+                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     ' ParentForm is Nothing until the control sits on a form, so this should run
                     ' only after the control has been placed.
                     .OwnerForm = Me.ParentForm
@@ -105,7 +105,7 @@ Partial Public Class Gruppenbeobachtung
                 FilterList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblHerkunftData_Herkunft))
 
                 With txtHerkunft
-                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Combo
+                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     ' sFilter goes into StdDataTable as the fifth argument, so the origin rules
                     ' narrow the rows in the table itself.
@@ -142,7 +142,7 @@ Partial Public Class Gruppenbeobachtung
                 FilterList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblDatumsGenauigkeit))
 
                 With txtGenauigkeitDatum
-                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Combo
+                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(
                                               BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblDatumsGenauigkeit, True, _BeobachtungGroupBasis.ID_Kategorie,), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblDatumsGenauigkeit), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblDatumsGenauigkeit), FilterList)
@@ -173,7 +173,7 @@ Partial Public Class Gruppenbeobachtung
 
                 With txtQuelle
                     ' The source list uses CodeToolTip instead of Combo, as the region list does.
-                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.CodeToolTip
+                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(
                                               BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblHerkunftData_Quelle, True, _BeobachtungGroupBasis.ID_Kategorie,), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblHerkunftData_Quelle), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblHerkunftData_Quelle), FilterList)
@@ -201,7 +201,7 @@ Partial Public Class Gruppenbeobachtung
                 FilterList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBeobachtungsData_Syncronisation))
 
                 With txtSyncronisation
-                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Combo
+                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(
                                               BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBeobachtungsData_Syncronisation, False, _BeobachtungGroupBasis.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBeobachtungsData_Syncronisation), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBeobachtungsData_Syncronisation), FilterList)
@@ -226,7 +226,7 @@ Partial Public Class Gruppenbeobachtung
                 FilterList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblHerkunftData_Herausgabe))
 
                 With txtHerausgabe
-                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Combo
+                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(
                                               BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblHerkunftData_Herausgabe, True, _BeobachtungGroupBasis.ID_Kategorie,), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblHerkunftData_Herausgabe), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblHerkunftData_Herausgabe), FilterList)
@@ -254,7 +254,7 @@ Partial Public Class Gruppenbeobachtung
                 FilterList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblHerkunftData_Verwendung))
 
                 With txtVerwendung
-                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Combo
+                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(
                                               BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblHerkunftData_Verwendung, True, _BeobachtungGroupBasis.ID_Kategorie,), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblHerkunftData_Verwendung), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblHerkunftData_Verwendung), FilterList)
@@ -282,7 +282,7 @@ Partial Public Class Gruppenbeobachtung
                 FilterList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBeobachtungData_Toleranz))
 
                 With txtToleranz
-                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Combo
+                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(
                                               BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBeobachtungData_Toleranz, True, _BeobachtungGroupBasis.ID_Kategorie,), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBeobachtungData_Toleranz), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBeobachtungData_Toleranz), FilterList)
@@ -315,7 +315,7 @@ Partial Public Class Gruppenbeobachtung
                 FilterList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBeobachtungData_Region))
 
                 With txtRegion
-                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.CodeToolTip
+                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(
                                               BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBeobachtungData_Region, True, _BeobachtungGroupBasis.ID_Kategorie,), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBeobachtungData_Region), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBeobachtungData_Region), FilterList)
@@ -343,7 +343,7 @@ Partial Public Class Gruppenbeobachtung
                 FilterList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBeobachtungData_Biotop))
 
                 With txtBiotop
-                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Combo
+                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(
                                               BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBeobachtungData_Biotop, True, _BeobachtungGroupBasis.ID_Kategorie,), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBeobachtungData_Biotop), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBeobachtungData_Biotop), FilterList)

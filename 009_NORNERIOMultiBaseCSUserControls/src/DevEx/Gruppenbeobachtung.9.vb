@@ -63,7 +63,7 @@ Partial Public Class Gruppenbeobachtung
             ' The point is rebuilt only when the coordinates differ from the ones it already
             ' holds.
             If _Fundpunkt.X <> _BeobachtungGroupBasis.xWGS84 Or _Fundpunkt.Y <> _BeobachtungGroupBasis.yWGS84 Then
-                _Fundpunkt.SetNewFundpunkt(_BeobachtungGroupBasis.xWGS84, _BeobachtungGroupBasis.yWGS84, GIS.clsCoordinateSystems.eKnownEPSGSystems.WGS84)
+                _Fundpunkt.SetNewFundpunkt(_BeobachtungGroupBasis.xWGS84, _BeobachtungGroupBasis.yWGS84, GIS.clsCoordinateSystems.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84)
             End If
             _GUID_Ort = _BeobachtungGroupBasis.GUID_Ort
             _Flag_Basisort = _BeobachtungGroupBasis.Flag_Basisort
@@ -158,7 +158,7 @@ Partial Public Class Gruppenbeobachtung
         If Toleranz = BaseClasses.clsEnums.eToleranz.KeineToleranzWert AndAlso CDbl(txtToleranz.Value) <> 0 Then Toleranz = CInt(txtToleranz.Value)
 
         If _Fundpunkt Is Nothing Then _Fundpunkt = New BaseClasses.clsFundpunkt
-        If _Fundpunkt.X <> xWGS84 OrElse _Fundpunkt.Y <> yWGS84 Then _Fundpunkt.SetNewFundpunkt(xWGS84, yWGS84, GIS.clsCoordinateSystems.eKnownEPSGSystems.WGS84)
+        If _Fundpunkt.X <> xWGS84 OrElse _Fundpunkt.Y <> yWGS84 Then _Fundpunkt.SetNewFundpunkt(xWGS84, yWGS84, GIS.clsCoordinateSystems.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84)
 
         ' From here on the method works with the point's own coordinates rather than the
         ' arguments.
@@ -372,7 +372,7 @@ Partial Public Class Gruppenbeobachtung
         RefreshDataFundpunkt(xWGS84, yWGS84)
         If xWGS84 <> 0 OrElse yWGS84 <> 0 Then
             Fundpunkt = New BaseClasses.clsFundpunkt
-            Fundpunkt.SetNewFundpunkt(xWGS84, yWGS84, GIS.clsCoordinateSystems.eKnownEPSGSystems.WGS84)
+            Fundpunkt.SetNewFundpunkt(xWGS84, yWGS84, GIS.clsCoordinateSystems.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84)
             ' With coordinates present, the stored raster strings passed in are ignored and
             ' rebuilt for ID_Toleranz from a local point; _Fundpunkt is not touched here.
             TK25RasterValue = Fundpunkt.TK25RasterText(ID_Toleranz)
@@ -443,7 +443,7 @@ Partial Public Class Gruppenbeobachtung
 
     Public Sub RefreshDataFundpunkt(Optional xWGS84 As Double = 0, Optional yWGS84 As Double = 0)
 
-        Dim EPSGTarget As Integer = GIS.clsCoordinateSystems.eKnownEPSGSystems.WGS84
+        Dim EPSGTarget As Integer = GIS.clsCoordinateSystems.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84
         Dim Suffix As String = ""
         Dim IsShapeInformation As Boolean
 
@@ -483,7 +483,7 @@ Partial Public Class Gruppenbeobachtung
                         EPSGTarget = 4326
                         Suffix = " (WGS84)"
                     Else
-                        If Not _App.NetObjects.Projection.ProjectPoint(xWGS84, yWGS84, GIS.clsCoordinateSystems.eKnownEPSGSystems.WGS84, _App.Optionen.ViewSettings.EPSG) Then
+                        If Not _App.NetObjects.Projection.ProjectPoint(xWGS84, yWGS84, GIS.clsCoordinateSystems.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84, _App.Optionen.ViewSettings.EPSG) Then
                             ' On a failed projection the coordinates are reloaded from the stored
                             ' point and shown as WGS84 with the suffix.
                             xWGS84 = _Fundpunkt.X
@@ -546,7 +546,7 @@ Partial Public Class Gruppenbeobachtung
         Ort = New BaseClasses.clsOrt(_App, GUID_Ort, False)
         If _Fundpunkt Is Nothing Then _Fundpunkt = New BaseClasses.clsFundpunkt
         If _Fundpunkt.X <> Ort.xWGS84 Or _Fundpunkt.Y <> Ort.yWGS84 Then
-            _Fundpunkt.SetNewFundpunkt(Ort.xWGS84, Ort.yWGS84, GIS.clsCoordinateSystems.eKnownEPSGSystems.WGS84)
+            _Fundpunkt.SetNewFundpunkt(Ort.xWGS84, Ort.yWGS84, GIS.clsCoordinateSystems.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84)
         End If
         RefreshDataOrt(Ort.Ortsbezeichnung, Ort.xWGS84, Ort.yWGS84, Ort.ID_Toleranz, Ort.Fundpunkt.TK25Raster, Ort.Fundpunkt.TK25Quadrant_Text, Ort.Raster, Ort.LAEACellCode, Ort.LAEARaster, Ort.LAEA1CellCode, Ort.Region, Ort.Hoehe, Ort.Biotop, Ort.Synonyme, Ort.Nummer)
 

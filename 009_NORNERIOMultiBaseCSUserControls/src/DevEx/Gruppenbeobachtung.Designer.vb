@@ -156,7 +156,7 @@ Partial Class Gruppenbeobachtung
         Me.txtMonat.Name = "txtMonat"
         Me.txtMonat.Size = New System.Drawing.Size(150, 20)
         Me.txtMonat.TabIndex = 1
-        Me.txtMonat.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+        Me.txtMonat.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'txtGenauigkeitDatum
         '
@@ -167,7 +167,7 @@ Partial Class Gruppenbeobachtung
         Me.txtGenauigkeitDatum.Name = "txtGenauigkeitDatum"
         Me.txtGenauigkeitDatum.Size = New System.Drawing.Size(400, 20)
         Me.txtGenauigkeitDatum.TabIndex = 2
-        Me.txtGenauigkeitDatum.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Text_Liste
+        Me.txtGenauigkeitDatum.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDownList
         '
         'txtBeobachter
         '
@@ -178,7 +178,7 @@ Partial Class Gruppenbeobachtung
         Me.txtBeobachter.Name = "txtBeobachter"
         Me.txtBeobachter.Size = New System.Drawing.Size(400, 20)
         Me.txtBeobachter.TabIndex = 3
-        Me.txtBeobachter.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Text_Liste
+        Me.txtBeobachter.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDownList
         '
         'txtWeitereBeobachter
         '
@@ -191,7 +191,7 @@ Partial Class Gruppenbeobachtung
         Me.txtWeitereBeobachter.Name = "txtWeitereBeobachter"
         Me.txtWeitereBeobachter.Size = New System.Drawing.Size(400, 20)
         Me.txtWeitereBeobachter.TabIndex = 4
-        Me.txtWeitereBeobachter.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+        Me.txtWeitereBeobachter.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'txtQuelle
         '
@@ -202,7 +202,7 @@ Partial Class Gruppenbeobachtung
         Me.txtQuelle.Name = "txtQuelle"
         Me.txtQuelle.Size = New System.Drawing.Size(400, 20)
         Me.txtQuelle.TabIndex = 5
-        Me.txtQuelle.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Text
+        Me.txtQuelle.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtHerkunft
         '
@@ -213,7 +213,7 @@ Partial Class Gruppenbeobachtung
         Me.txtHerkunft.Name = "txtHerkunft"
         Me.txtHerkunft.Size = New System.Drawing.Size(150, 20)
         Me.txtHerkunft.TabIndex = 6
-        Me.txtHerkunft.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Text_Liste
+        Me.txtHerkunft.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDownList
         '
         'txtSyncronisation
         '
@@ -224,7 +224,7 @@ Partial Class Gruppenbeobachtung
         Me.txtSyncronisation.Name = "txtSyncronisation"
         Me.txtSyncronisation.Size = New System.Drawing.Size(150, 20)
         Me.txtSyncronisation.TabIndex = 7
-        Me.txtSyncronisation.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Text_Liste
+        Me.txtSyncronisation.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDownList
         '
         'txtHerausgabe
         '
@@ -235,7 +235,7 @@ Partial Class Gruppenbeobachtung
         Me.txtHerausgabe.Name = "txtHerausgabe"
         Me.txtHerausgabe.Size = New System.Drawing.Size(150, 20)
         Me.txtHerausgabe.TabIndex = 8
-        Me.txtHerausgabe.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Text_Liste
+        Me.txtHerausgabe.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDownList
         '
         'txtVerwendung
         '
@@ -246,7 +246,7 @@ Partial Class Gruppenbeobachtung
         Me.txtVerwendung.Name = "txtVerwendung"
         Me.txtVerwendung.Size = New System.Drawing.Size(150, 20)
         Me.txtVerwendung.TabIndex = 9
-        Me.txtVerwendung.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Text_Liste
+        Me.txtVerwendung.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDownList
         '
         'txtOrtsbezeichnung
         '
@@ -259,7 +259,7 @@ Partial Class Gruppenbeobachtung
         Me.txtOrtsbezeichnung.Name = "txtOrtsbezeichnung"
         Me.txtOrtsbezeichnung.Size = New System.Drawing.Size(400, 20)
         Me.txtOrtsbezeichnung.TabIndex = 10
-        Me.txtOrtsbezeichnung.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+        Me.txtOrtsbezeichnung.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'txtSynonymeNummer
         '
@@ -272,7 +272,7 @@ Partial Class Gruppenbeobachtung
         Me.txtSynonymeNummer.Name = "txtSynonymeNummer"
         Me.txtSynonymeNummer.Size = New System.Drawing.Size(400, 20)
         Me.txtSynonymeNummer.TabIndex = 11
-        Me.txtSynonymeNummer.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+        Me.txtSynonymeNummer.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'txtMTB
         '
@@ -285,7 +285,7 @@ Partial Class Gruppenbeobachtung
         Me.txtMTB.Name = "txtMTB"
         Me.txtMTB.Size = New System.Drawing.Size(150, 20)
         Me.txtMTB.TabIndex = 12
-        Me.txtMTB.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+        Me.txtMTB.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'txtX
         '
@@ -298,7 +298,7 @@ Partial Class Gruppenbeobachtung
         Me.txtX.Name = "txtX"
         Me.txtX.Size = New System.Drawing.Size(150, 20)
         Me.txtX.TabIndex = 13
-        Me.txtX.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+        Me.txtX.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'txtLAEA
         '
@@ -311,7 +311,7 @@ Partial Class Gruppenbeobachtung
         Me.txtLAEA.Name = "txtLAEA"
         Me.txtLAEA.Size = New System.Drawing.Size(150, 20)
         Me.txtLAEA.TabIndex = 14
-        Me.txtLAEA.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+        Me.txtLAEA.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'txtY
         '
@@ -324,7 +324,7 @@ Partial Class Gruppenbeobachtung
         Me.txtY.Name = "txtY"
         Me.txtY.Size = New System.Drawing.Size(150, 20)
         Me.txtY.TabIndex = 15
-        Me.txtY.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+        Me.txtY.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'txtToleranz
         '
@@ -335,7 +335,7 @@ Partial Class Gruppenbeobachtung
         Me.txtToleranz.Name = "txtToleranz"
         Me.txtToleranz.Size = New System.Drawing.Size(400, 20)
         Me.txtToleranz.TabIndex = 16
-        Me.txtToleranz.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Text_Liste
+        Me.txtToleranz.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDownList
         '
         'txtRegion
         '
@@ -346,7 +346,7 @@ Partial Class Gruppenbeobachtung
         Me.txtRegion.Name = "txtRegion"
         Me.txtRegion.Size = New System.Drawing.Size(150, 20)
         Me.txtRegion.TabIndex = 17
-        Me.txtRegion.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Text
+        Me.txtRegion.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtShapeInfo
         '
@@ -359,7 +359,7 @@ Partial Class Gruppenbeobachtung
         Me.txtShapeInfo.Name = "txtShapeInfo"
         Me.txtShapeInfo.Size = New System.Drawing.Size(150, 20)
         Me.txtShapeInfo.TabIndex = 18
-        Me.txtShapeInfo.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+        Me.txtShapeInfo.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'txtHoehe
         '
@@ -375,7 +375,7 @@ Partial Class Gruppenbeobachtung
         Me.txtHoehe.Name = "txtHoehe"
         Me.txtHoehe.Size = New System.Drawing.Size(400, 20)
         Me.txtHoehe.TabIndex = 19
-        Me.txtHoehe.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+        Me.txtHoehe.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'txtBiotop
         '
@@ -386,7 +386,7 @@ Partial Class Gruppenbeobachtung
         Me.txtBiotop.Name = "txtBiotop"
         Me.txtBiotop.Size = New System.Drawing.Size(400, 20)
         Me.txtBiotop.TabIndex = 20
-        Me.txtBiotop.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Text_Liste
+        Me.txtBiotop.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDownList
         '
         'GridGroupingControl
         '
@@ -400,7 +400,7 @@ Partial Class Gruppenbeobachtung
         Me.GridGroupingControl.AllowUserResizeRows = False
         Me.GridGroupingControl.AppTitle = ""
         Me.GridGroupingControl.ColumnMinWidth = 100
-        Me.GridGroupingControl.FilterBarModus = NORNERIO.Standard.Controls.DevEx.GridEx.eFilterBarModus.Aktive_Grid_Straight
+        Me.GridGroupingControl.FilterBarModus = NORNERIO.Standard.Controls.DevEx.GridEx.eFilterBarModus.Extended
         Me.GridGroupingControl.InternContextmenuOnHeaders_Enabled = False
         Me.GridGroupingControl.InternContextmenuOnHeaders_ShowColumnSchema = False
         Me.GridGroupingControl.InternContextmenuOnHeaders_ShowColumnSelector = False

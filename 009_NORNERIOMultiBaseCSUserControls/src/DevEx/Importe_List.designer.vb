@@ -42,7 +42,7 @@ Partial Class Importe_List
         Me.GridGroupingControl.AppTitle = ""
         Me.GridGroupingControl.ColumnMinWidth = 100
         Me.GridGroupingControl.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.GridGroupingControl.FilterBarModus = Standard.Controls.DevEx.GridEx.eFilterBarModus.EindeutigeWerteAnzeigen
+        Me.GridGroupingControl.FilterBarModus = Standard.Controls.DevEx.GridEx.eFilterBarModus.WennSichtbar
         Me.GridGroupingControl.InternContextmenuOnHeaders_Enabled = False
         Me.GridGroupingControl.InternContextmenuOnHeaders_ShowColumnSchema = False
         Me.GridGroupingControl.InternContextmenuOnHeaders_ShowColumnSelector = False
@@ -79,7 +79,7 @@ Partial Class Importe_List
         Me.SimpleFilterBar.AllowKlammern = True
         Me.SimpleFilterBar.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.SimpleFilterBar.BindingSourceAdditionalFilter = ""
-        Me.SimpleFilterBar.DBMS = Standard.BaseClasses.Enums.eDBMS.OleDb
+        Me.SimpleFilterBar.DBMS = Standard.BaseClasses.Enums.eDBMS.eAccess
         Me.SimpleFilterBar.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.SimpleFilterBar.FilterText = ""
         Me.SimpleFilterBar.HeaderDescription = ""
@@ -91,7 +91,7 @@ Partial Class Importe_List
         Me.SimpleFilterBar.ShowFieldSelector = True
         Me.SimpleFilterBar.Size = New System.Drawing.Size(830, 110)
         Me.SimpleFilterBar.TabIndex = 1
-        Me.SimpleFilterBar.WildCardModus = Standard.Controls.DevEx.SimpleFilterBar.eWildCardModus.Enthaelt
+        Me.SimpleFilterBar.WildCardModus = Standard.Controls.DevEx.SimpleFilterBar.eWildCardModus.VornUndHinten
         '
         'Importe_List
         '

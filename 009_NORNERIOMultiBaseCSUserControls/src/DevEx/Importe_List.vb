@@ -190,7 +190,7 @@ Public Class Importe_List
 
             .IsReadOnly = True
             .IsUseAutoColumnWidths = True
-            .BreiteAusfuellen = GridEx.eBreiteAusfuellen.letzteSpalte
+            .BreiteAusfuellen = GridEx.eBreiteAusfuellen.BeiEinerSpalte
             .AllowUserResizeRows = False
             .AlternatingRowColor = _App.System.AlternatingRowColor
             .SelectionBackColor = _App.System.SelectionColor
@@ -789,9 +789,9 @@ Public Class Importe_List
             ' own forms and everything else uses YEAR(), which fits the OLE DB default of the
             ' filter bar.
             Select Case _App.Database.DBMS
-                Case Standard.BaseClasses.Enums.eDBMS.Oracle
+                Case Standard.BaseClasses.Enums.eDBMS.eOracle
                     SQL.Append("TO_NUMBER(TO_CHAR(DATEIMPORT,'YYYY'))=" & List_Filter_Jahr & " ")
-                Case Standard.BaseClasses.Enums.eDBMS.PostgreSQL
+                Case Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                     SQL.Append("date_part('year', DateImport)=" & List_Filter_Jahr & " ")
                 Case Else
                     SQL.Append("YEAR(DateImport)=" & List_Filter_Jahr & " ")

@@ -40,7 +40,7 @@ Partial Class KorrekturElemente_List
         GridGroupingControl.AppTitle = ""
         GridGroupingControl.ColumnMinWidth = 100
         GridGroupingControl.Dock = DockStyle.Fill
-        GridGroupingControl.FilterBarModus = NORNERIO.Standard.Controls.DevEx.GridEx.eFilterBarModus.SearchAsYouTypeEnabled
+        GridGroupingControl.FilterBarModus = NORNERIO.Standard.Controls.DevEx.GridEx.eFilterBarModus.Simple
         GridGroupingControl.InternContextmenuOnHeaders_Enabled = False
         GridGroupingControl.InternContextmenuOnHeaders_ShowColumnSchema = False
         GridGroupingControl.InternContextmenuOnHeaders_ShowColumnSelector = False
@@ -78,7 +78,7 @@ Partial Class KorrekturElemente_List
         SimpleFilterBar.AutoSizeMode = AutoSizeMode.GrowAndShrink
         SimpleFilterBar.AutoStartSearch = True
         SimpleFilterBar.BindingSourceAdditionalFilter = ""
-        SimpleFilterBar.DBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.AkkuKartei4
+        SimpleFilterBar.DBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess
         SimpleFilterBar.Dock = DockStyle.Bottom
         SimpleFilterBar.FilterText = ""
         SimpleFilterBar.HeaderDescription = ""
@@ -90,7 +90,7 @@ Partial Class KorrekturElemente_List
         SimpleFilterBar.ShowFieldSelector = True
         SimpleFilterBar.Size = New Size(830, 110)
         SimpleFilterBar.TabIndex = 1
-        SimpleFilterBar.WildCardModus = NORNERIO.Standard.Controls.DevEx.SimpleFilterBar.eWildCardModus.StartsWith
+        SimpleFilterBar.WildCardModus = NORNERIO.Standard.Controls.DevEx.SimpleFilterBar.eWildCardModus.Hinten
         ' 
         ' KorrekturElemente_List
         ' 

@@ -71,7 +71,7 @@ Partial Class KorrekturInformationen_List
         Me.SimpleFilterBar.AllowChangeWildCardModus = False
         Me.SimpleFilterBar.AllowKlammern = True
         Me.SimpleFilterBar.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
-        Me.SimpleFilterBar.DBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSAccess
+        Me.SimpleFilterBar.DBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess
         Me.SimpleFilterBar.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.SimpleFilterBar.FilterText = ""
         Me.SimpleFilterBar.HeaderDescription = ""
@@ -83,7 +83,7 @@ Partial Class KorrekturInformationen_List
         Me.SimpleFilterBar.ShowFieldSelector = True
         Me.SimpleFilterBar.Size = New System.Drawing.Size(711, 110)
         Me.SimpleFilterBar.TabIndex = 1
-        Me.SimpleFilterBar.WildCardModus = NORNERIO.Standard.Controls.DevEx.SimpleFilterBar.eWildCardModus.keine
+        Me.SimpleFilterBar.WildCardModus = NORNERIO.Standard.Controls.DevEx.SimpleFilterBar.eWildCardModus.Keine
         '
         'KorrekturInformationen_List
         '

@@ -132,12 +132,12 @@ Public Class KorrekturInformationen_List : Inherits ctlBase
 
             .IsReadOnly = True
             .IsUseAutoColumnWidths = True
-            .BreiteAusfuellen = GridEx.eBreiteAusfuellen.SpaltenBreite
+            .BreiteAusfuellen = GridEx.eBreiteAusfuellen.Nie
             .AllowUserResizeRows = False
             .AlternatingRowColor = _App.System.AlternatingRowColor
             .SelectionBackColor = _App.System.SelectionColor
-            .ListItemSize = _App.Optionen.ViewSettings.ListItemSize
-            .ListItemFont = _App.Optionen.ViewSettings.ListItemFont
+            .ListItemSize = CType(_App.Optionen.ViewSettings.ListItemSize, GridEx.eListItemSize)
+            .ListItemFont = CType(_App.Optionen.ViewSettings.ListItemFont, GridEx.eListItemFont)
 
             .ExcludeColumns.Clear()
             .ExcludeColumns.Add("GUID_KorrekturInformationen")
@@ -256,8 +256,8 @@ Public Class KorrekturInformationen_List : Inherits ctlBase
         With GridGroupingControl
             .IsUseAlternatingRowColor = _App.Optionen.AppSettings.IsShowGrid2Farbig
             .IsUseGridLines = _App.Optionen.AppSettings.IsShowGridLines
-            .ListItemSize = _App.Optionen.ViewSettings.ListItemSize
-            .ListItemFont = _App.Optionen.ViewSettings.ListItemFont
+            .ListItemSize = CType(_App.Optionen.ViewSettings.ListItemSize, GridEx.eListItemSize)
+            .ListItemFont = CType(_App.Optionen.ViewSettings.ListItemFont, GridEx.eListItemFont)
         End With
     End Sub
 

@@ -173,7 +173,7 @@ Partial Public Class Monitoring
 			' Only the two SQL Server 2012 variants allow editing at all; every other DBMS, Access
 			' included, leaves the record read-only.
 			Select Case _App.Database.DBMS
-				Case Enums.eDBMS.SqlServer_2012, Enums.eDBMS.SqlServerExpress_2012
+				Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServer
 
 				Case Else
 					Return False
@@ -409,7 +409,7 @@ Partial Public Class Monitoring
 			' Access uses IN where the other DBMS use =. Both return "" when no row matches the
 			' filter. Records are ordered by ID_Daten, and the filter uses ID_AddIn, not
 			' ID_AddIn_Daten.
-			Case Enums.eDBMS.Access
+			Case Enums.eDBMS.eAccess
 				Return NZ(_App.NetObjects.Access.ExecuteScalar(_App.Database.OLEDBConnection,
 															   "SELECT GUID_Daten FROM tblDaten WHERE ID_Daten IN (SELECT MIN(ID_Daten) FROM tblDaten WHERE " &
 															   filter & ")", _App.Database.CommandTimeOut,
@@ -434,7 +434,7 @@ Partial Public Class Monitoring
 		End If
 
 		Select Case _App.Database.DBMS
-			Case Enums.eDBMS.Access
+			Case Enums.eDBMS.eAccess
 				Return NZ(_App.NetObjects.Access.ExecuteScalar(_App.Database.OLEDBConnection,
 															   "SELECT GUID_Daten FROM tblDaten WHERE ID_Daten IN (SELECT MAX(ID_Daten) FROM tblDaten WHERE " &
 															   filter & ")", _App.Database.CommandTimeOut,
@@ -461,7 +461,7 @@ Partial Public Class Monitoring
 		End If
 
 		Select Case _App.Database.DBMS
-			Case Enums.eDBMS.Access
+			Case Enums.eDBMS.eAccess
 				sql = "SELECT GUID_Daten FROM tblDaten WHERE ID_Daten IN (SELECT MIN(ID_Daten) FROM tblDaten WHERE ID_Daten > (SELECT ID_Daten FROM tblDaten WHERE GUID_Daten=" & FormatGUID(GUID_Daten,
 														  _App.Database.
 														  OLEDBConnection, ",", True) &
@@ -504,7 +504,7 @@ Partial Public Class Monitoring
 		End If
 
 		Select Case _App.Database.DBMS
-			Case Enums.eDBMS.Access
+			Case Enums.eDBMS.eAccess
 				sql = "SELECT GUID_Daten FROM tblDaten WHERE ID_Daten IN (SELECT MAX(ID_Daten) FROM tblDaten WHERE ID_Daten < (SELECT ID_Daten FROM tblDaten WHERE GUID_Daten=" & FormatGUID(GUID_Daten,
 														  _App.Database.
 														  OLEDBConnection, ",", True) &
@@ -582,7 +582,7 @@ Partial Public Class Monitoring
 			.MultiSelect = False
 
 			.BildlaufSenkrecht = NORNERIO.Standard.Controls.DevEx.GridEx.eBildlauf.Immer
-			.BildlaufWaagerecht = NORNERIO.Standard.Controls.DevEx.GridEx.eBildlauf.Nie
+			.BildlaufWaagerecht = NORNERIO.Standard.Controls.DevEx.GridEx.eBildlauf.Aus
 
 			.ListItemSize = _App.Optionen.ViewSettings.ListItemSize
 			.ListItemFont = _App.Optionen.ViewSettings.ListItemFont

@@ -45,7 +45,7 @@ Partial Public Class Monitoring
                     lstHidden.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter))
 
                     With Allgemein.txtBeobachter
-                        .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.txtCombo_Auto
+                        .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                         .OwnerForm = Me.ParentForm
                         .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Beobachter,, _Beobachtung.ID_Kategorie,,,), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter), lstHidden)
                     End With
@@ -87,7 +87,7 @@ Partial Public Class Monitoring
                 lstHidden.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter))
 
                 With Allgemein.txtBestimmer
-                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.txtCombo_Auto
+                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Beobachter,, _Beobachtung.ID_Kategorie,,,), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter), lstHidden)
                 End With
@@ -120,7 +120,7 @@ Partial Public Class Monitoring
                 With Allgemein.txtQuelle
                     ' Only this field uses txtCombo_GetDatatable. All the others use
                     ' txtCombo_Auto.
-                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.txtCombo_GetDatatable
+                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Quelle,, _Beobachtung.ID_Kategorie,,,), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Quelle), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Quelle), lstHidden)
                 End With
@@ -153,7 +153,7 @@ Partial Public Class Monitoring
                 lstHidden.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Sammlung))
 
                 With Allgemein.txtSammlung
-                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.txtCombo_Auto
+                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Sammlung,, _Beobachtung.ID_Kategorie,,,), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Sammlung), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Sammlung), lstHidden)
                 End With
@@ -208,7 +208,7 @@ Partial Public Class Monitoring
                 lstHidden.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Herkunft))
 
                 With Allgemein.txtHerkunft
-                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.txtCombo_Auto
+                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     ' strFilter goes in as the fifth argument of StdDataTable. This is the only
                     ' lookup here that passes a filter.
@@ -258,7 +258,7 @@ Partial Public Class Monitoring
                 lstHidden.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.FotoQualitaet))
 
                 With Allgemein.txtQualitaet
-                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.txtCombo_Auto
+                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FotoQualitaet,, _Beobachtung.ID_Kategorie,,,), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.FotoQualitaet), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FotoQualitaet), lstHidden)
                 End With
@@ -298,7 +298,7 @@ Partial Public Class Monitoring
                 lstHidden.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.HerausgabeAufForderung))
 
                 With Allgemein.txtHerausgabe
-                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.txtCombo_Auto
+                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.HerausgabeAufForderung,, _Beobachtung.ID_Kategorie,,,), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.HerausgabeAufForderung), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.HerausgabeAufForderung), lstHidden)
                 End With
@@ -337,7 +337,7 @@ Partial Public Class Monitoring
                 lstHidden.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.cBreiteZeilenspalte))
 
                 With Allgemein.txtVerwendung
-                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.txtCombo_Auto
+                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.cBreiteZeilenspalte,, _Beobachtung.ID_Kategorie,,,), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.cBreiteZeilenspalte), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.cBreiteZeilenspalte), lstHidden)
                 End With
@@ -375,7 +375,7 @@ Partial Public Class Monitoring
                 lstHidden.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.cParameter_Gangart))
 
                 With Allgemein.txtNachweissicherheit
-                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.txtCombo_Auto
+                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     ' Passes 0 in place of _Beobachtung.ID_Kategorie, unlike the other lookups in
                     ' this method.
@@ -417,7 +417,7 @@ Partial Public Class Monitoring
                 lstHidden.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.cParameter_Gangart))
 
                 With Allgemein.txtNachweissicherheit_Erstbewertung
-                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.txtCombo_Auto
+                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     ' Passes 0 for the category, the same as the block above.
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.cParameter_Gangart,, 0,,,), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.cParameter_Gangart), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.cParameter_Gangart), lstHidden)
@@ -458,7 +458,7 @@ Partial Public Class Monitoring
                 lstHidden.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.FenstergroesseMeter))
 
                 With Allgemein.txtToleranz
-                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.txtCombo_Auto
+                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FenstergroesseMeter,, _Beobachtung.ID_Kategorie,,,), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.FenstergroesseMeter), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FenstergroesseMeter), lstHidden)
 
@@ -501,7 +501,7 @@ Partial Public Class Monitoring
                 lstHidden.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.cTerritorium))
 
                 With Allgemein.txtTerritorium
-                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.txtCombo_Auto
+                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.cTerritorium,, _Beobachtung.ID_Kategorie,,,), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.cTerritorium), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.cTerritorium), lstHidden)
 

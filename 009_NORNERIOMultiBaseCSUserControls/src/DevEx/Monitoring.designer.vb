@@ -153,7 +153,7 @@ Namespace DevEx
             '
             Me.DataGridMonitoring.AccessibleDescription = "Parameter der Beobachtung mit ihren Werten; je Zeile ein Parameter."
             Me.DataGridMonitoring.AccessibleName = "Monitoring-Daten"
-            Me.DataGridMonitoring.BildlaufSenkrecht = NORNERIO.Standard.Controls.DevEx.GridEx.eBildlauf.Automatisch
+            Me.DataGridMonitoring.BildlaufSenkrecht = NORNERIO.Standard.Controls.DevEx.GridEx.eBildlauf.BeiBedarf
             Me.DataGridMonitoring.BildlaufWaagerecht = NORNERIO.Standard.Controls.DevEx.GridEx.eBildlauf.Immer
             Me.DataGridMonitoring.Location = New System.Drawing.Point(16, 336)
             Me.DataGridMonitoring.Name = "DataGridMonitoring"

@@ -150,7 +150,7 @@ Partial Class Monitoring_Wolf_Allgemein
         Me.txtMonat.IsButtonVisible = False
         Me.txtMonat.Name = "txtMonat"
         Me.txtMonat.TabIndex = 1
-        Me.txtMonat.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Sichtbar
+        Me.txtMonat.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'txtBeobachter
         '
@@ -159,7 +159,7 @@ Partial Class Monitoring_Wolf_Allgemein
         Me.txtBeobachter.ButtonToolTip = "Beobachter suchen ..."
         Me.txtBeobachter.Name = "txtBeobachter"
         Me.txtBeobachter.TabIndex = 2
-        Me.txtBeobachter.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Sichtbar
+        Me.txtBeobachter.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtBestimmer
         '
@@ -168,7 +168,7 @@ Partial Class Monitoring_Wolf_Allgemein
         Me.txtBestimmer.ButtonToolTip = "Bestimmer suchen ..."
         Me.txtBestimmer.Name = "txtBestimmer"
         Me.txtBestimmer.TabIndex = 3
-        Me.txtBestimmer.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Sichtbar
+        Me.txtBestimmer.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtWeitereBeobachter
         '
@@ -179,7 +179,7 @@ Partial Class Monitoring_Wolf_Allgemein
         Me.txtWeitereBeobachter.MaxLength = 255
         Me.txtWeitereBeobachter.Name = "txtWeitereBeobachter"
         Me.txtWeitereBeobachter.TabIndex = 4
-        Me.txtWeitereBeobachter.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Sichtbar
+        Me.txtWeitereBeobachter.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'txtNachweissicherheit_Erstbewertung
         '
@@ -188,7 +188,7 @@ Partial Class Monitoring_Wolf_Allgemein
         Me.txtNachweissicherheit_Erstbewertung.ButtonToolTip = "Nachweissicherheit (Erstbewertung) suchen..."
         Me.txtNachweissicherheit_Erstbewertung.Name = "txtNachweissicherheit_Erstbewertung"
         Me.txtNachweissicherheit_Erstbewertung.TabIndex = 5
-        Me.txtNachweissicherheit_Erstbewertung.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Sichtbar
+        Me.txtNachweissicherheit_Erstbewertung.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtNachweissicherheit
         '
@@ -197,7 +197,7 @@ Partial Class Monitoring_Wolf_Allgemein
         Me.txtNachweissicherheit.ButtonToolTip = "Nachweissicherheit suchen..."
         Me.txtNachweissicherheit.Name = "txtNachweissicherheit"
         Me.txtNachweissicherheit.TabIndex = 6
-        Me.txtNachweissicherheit.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Sichtbar
+        Me.txtNachweissicherheit.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtQuelle
         '
@@ -207,7 +207,7 @@ Partial Class Monitoring_Wolf_Allgemein
         Me.txtQuelle.MaxLength = 255
         Me.txtQuelle.Name = "txtQuelle"
         Me.txtQuelle.TabIndex = 7
-        Me.txtQuelle.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Sichtbar
+        Me.txtQuelle.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtSammlung
         '
@@ -216,7 +216,7 @@ Partial Class Monitoring_Wolf_Allgemein
         Me.txtSammlung.ButtonToolTip = "Sammlung suchen ..."
         Me.txtSammlung.Name = "txtSammlung"
         Me.txtSammlung.TabIndex = 8
-        Me.txtSammlung.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Sichtbar
+        Me.txtSammlung.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtHerkunft
         '
@@ -225,7 +225,7 @@ Partial Class Monitoring_Wolf_Allgemein
         Me.txtHerkunft.ButtonToolTip = "Herkunft suchen ..."
         Me.txtHerkunft.Name = "txtHerkunft"
         Me.txtHerkunft.TabIndex = 9
-        Me.txtHerkunft.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Sichtbar
+        Me.txtHerkunft.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtQualitaet
         '
@@ -234,7 +234,7 @@ Partial Class Monitoring_Wolf_Allgemein
         Me.txtQualitaet.ButtonToolTip = "Qualität suchen ..."
         Me.txtQualitaet.Name = "txtQualitaet"
         Me.txtQualitaet.TabIndex = 10
-        Me.txtQualitaet.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Sichtbar
+        Me.txtQualitaet.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtHerausgabe
         '
@@ -243,7 +243,7 @@ Partial Class Monitoring_Wolf_Allgemein
         Me.txtHerausgabe.ButtonToolTip = "Herausgabegenauigkeit suchen ..."
         Me.txtHerausgabe.Name = "txtHerausgabe"
         Me.txtHerausgabe.TabIndex = 11
-        Me.txtHerausgabe.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Sichtbar
+        Me.txtHerausgabe.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtVerwendung
         '
@@ -252,7 +252,7 @@ Partial Class Monitoring_Wolf_Allgemein
         Me.txtVerwendung.ButtonToolTip = "Verwendung suchen ..."
         Me.txtVerwendung.Name = "txtVerwendung"
         Me.txtVerwendung.TabIndex = 12
-        Me.txtVerwendung.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Sichtbar
+        Me.txtVerwendung.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtOrtsbezeichnung
         '
@@ -264,7 +264,7 @@ Partial Class Monitoring_Wolf_Allgemein
         Me.txtOrtsbezeichnung.MaxLength = 255
         Me.txtOrtsbezeichnung.Name = "txtOrtsbezeichnung"
         Me.txtOrtsbezeichnung.TabIndex = 13
-        Me.txtOrtsbezeichnung.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Sichtbar
+        Me.txtOrtsbezeichnung.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'txtToleranz
         '
@@ -273,7 +273,7 @@ Partial Class Monitoring_Wolf_Allgemein
         Me.txtToleranz.ButtonToolTip = "Toleranz suchen ..."
         Me.txtToleranz.Name = "txtToleranz"
         Me.txtToleranz.TabIndex = 14
-        Me.txtToleranz.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Sichtbar
+        Me.txtToleranz.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtKoordinaten
         '
@@ -285,7 +285,7 @@ Partial Class Monitoring_Wolf_Allgemein
         Me.txtKoordinaten.Name = "txtKoordinaten"
         Me.txtKoordinaten.TabIndex = 15
         Me.txtKoordinaten.TabStop = False
-        Me.txtKoordinaten.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Sichtbar
+        Me.txtKoordinaten.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'txtTerritorium
         '
@@ -294,7 +294,7 @@ Partial Class Monitoring_Wolf_Allgemein
         Me.txtTerritorium.ButtonToolTip = "Territorium suchen ..."
         Me.txtTerritorium.Name = "txtTerritorium"
         Me.txtTerritorium.TabIndex = 16
-        Me.txtTerritorium.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Sichtbar
+        Me.txtTerritorium.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtAktenzeichen
         '
@@ -305,7 +305,7 @@ Partial Class Monitoring_Wolf_Allgemein
         Me.txtAktenzeichen.MaxLength = 255
         Me.txtAktenzeichen.Name = "txtAktenzeichen"
         Me.txtAktenzeichen.TabIndex = 17
-        Me.txtAktenzeichen.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Sichtbar
+        Me.txtAktenzeichen.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'txtShapeInfo
         '
@@ -317,7 +317,7 @@ Partial Class Monitoring_Wolf_Allgemein
         Me.txtShapeInfo.Name = "txtShapeInfo"
         Me.txtShapeInfo.TabIndex = 18
         Me.txtShapeInfo.TabStop = False
-        Me.txtShapeInfo.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Sichtbar
+        Me.txtShapeInfo.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'Root
         '

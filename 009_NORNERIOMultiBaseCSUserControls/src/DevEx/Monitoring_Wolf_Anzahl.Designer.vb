@@ -100,7 +100,7 @@ Partial Class Monitoring_Wolf_Anzahl
         txtAnzahl.IsSorted = False
         txtAnzahl.Name = "txtAnzahl"
         txtAnzahl.TabIndex = 0
-        txtAnzahl.Type = Standard.Controls.DevEx.Eingabe.eType.Integer
+        txtAnzahl.Type = Standard.Controls.DevEx.Eingabe.eType.Textbox
         ' 
         ' txtEinheit
         ' 
@@ -111,7 +111,7 @@ Partial Class Monitoring_Wolf_Anzahl
         txtEinheit.ListTimerInterval = 400
         txtEinheit.Name = "txtEinheit"
         txtEinheit.TabIndex = 1
-        txtEinheit.Type = Standard.Controls.DevEx.FilterTextBox.eType.NumericTokens
+        txtEinheit.Type = Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         ' 
         ' txtAdult
         ' 
@@ -122,7 +122,7 @@ Partial Class Monitoring_Wolf_Anzahl
         txtAdult.IsSorted = False
         txtAdult.Name = "txtAdult"
         txtAdult.TabIndex = 2
-        txtAdult.Type = Standard.Controls.DevEx.Eingabe.eType.Integer
+        txtAdult.Type = Standard.Controls.DevEx.Eingabe.eType.Textbox
         ' 
         ' txtSubAdult
         ' 
@@ -133,7 +133,7 @@ Partial Class Monitoring_Wolf_Anzahl
         txtSubAdult.IsSorted = False
         txtSubAdult.Name = "txtSubAdult"
         txtSubAdult.TabIndex = 3
-        txtSubAdult.Type = Standard.Controls.DevEx.Eingabe.eType.Integer
+        txtSubAdult.Type = Standard.Controls.DevEx.Eingabe.eType.Textbox
         ' 
         ' txtJuvenil
         ' 
@@ -144,7 +144,7 @@ Partial Class Monitoring_Wolf_Anzahl
         txtJuvenil.IsSorted = False
         txtJuvenil.Name = "txtJuvenil"
         txtJuvenil.TabIndex = 4
-        txtJuvenil.Type = Standard.Controls.DevEx.Eingabe.eType.Integer
+        txtJuvenil.Type = Standard.Controls.DevEx.Eingabe.eType.Textbox
         ' 
         ' txtAlterUnbekannt
         ' 
@@ -155,7 +155,7 @@ Partial Class Monitoring_Wolf_Anzahl
         txtAlterUnbekannt.IsSorted = False
         txtAlterUnbekannt.Name = "txtAlterUnbekannt"
         txtAlterUnbekannt.TabIndex = 5
-        txtAlterUnbekannt.Type = Standard.Controls.DevEx.Eingabe.eType.Integer
+        txtAlterUnbekannt.Type = Standard.Controls.DevEx.Eingabe.eType.Textbox
         ' 
         ' txtAdultMaennlich
         ' 
@@ -166,7 +166,7 @@ Partial Class Monitoring_Wolf_Anzahl
         txtAdultMaennlich.IsSorted = False
         txtAdultMaennlich.Name = "txtAdultMaennlich"
         txtAdultMaennlich.TabIndex = 6
-        txtAdultMaennlich.Type = Standard.Controls.DevEx.Eingabe.eType.Integer
+        txtAdultMaennlich.Type = Standard.Controls.DevEx.Eingabe.eType.Textbox
         ' 
         ' txtAdultWeiblich
         ' 
@@ -177,7 +177,7 @@ Partial Class Monitoring_Wolf_Anzahl
         txtAdultWeiblich.IsSorted = False
         txtAdultWeiblich.Name = "txtAdultWeiblich"
         txtAdultWeiblich.TabIndex = 7
-        txtAdultWeiblich.Type = Standard.Controls.DevEx.Eingabe.eType.Integer
+        txtAdultWeiblich.Type = Standard.Controls.DevEx.Eingabe.eType.Textbox
         ' 
         ' txtSubAdultMaennlich
         ' 
@@ -188,7 +188,7 @@ Partial Class Monitoring_Wolf_Anzahl
         txtSubAdultMaennlich.IsSorted = False
         txtSubAdultMaennlich.Name = "txtSubAdultMaennlich"
         txtSubAdultMaennlich.TabIndex = 8
-        txtSubAdultMaennlich.Type = Standard.Controls.DevEx.Eingabe.eType.Integer
+        txtSubAdultMaennlich.Type = Standard.Controls.DevEx.Eingabe.eType.Textbox
         ' 
         ' txtSubAdultWeiblich
         ' 
@@ -199,7 +199,7 @@ Partial Class Monitoring_Wolf_Anzahl
         txtSubAdultWeiblich.IsSorted = False
         txtSubAdultWeiblich.Name = "txtSubAdultWeiblich"
         txtSubAdultWeiblich.TabIndex = 9
-        txtSubAdultWeiblich.Type = Standard.Controls.DevEx.Eingabe.eType.Integer
+        txtSubAdultWeiblich.Type = Standard.Controls.DevEx.Eingabe.eType.Textbox
         ' 
         ' txtGeschlechtUnbekannt
         ' 
@@ -210,7 +210,7 @@ Partial Class Monitoring_Wolf_Anzahl
         txtGeschlechtUnbekannt.IsSorted = False
         txtGeschlechtUnbekannt.Name = "txtGeschlechtUnbekannt"
         txtGeschlechtUnbekannt.TabIndex = 10
-        txtGeschlechtUnbekannt.Type = Standard.Controls.DevEx.Eingabe.eType.Integer
+        txtGeschlechtUnbekannt.Type = Standard.Controls.DevEx.Eingabe.eType.Textbox
         ' 
         ' txtAnzahlDetails
         ' 
@@ -221,7 +221,7 @@ Partial Class Monitoring_Wolf_Anzahl
         txtAnzahlDetails.MaxLength = 255
         txtAnzahlDetails.Name = "txtAnzahlDetails"
         txtAnzahlDetails.TabIndex = 11
-        txtAnzahlDetails.Type = Standard.Controls.DevEx.Eingabe.eType.Integer
+        txtAnzahlDetails.Type = Standard.Controls.DevEx.Eingabe.eType.Textbox
         ' 
         ' txtBemerkung
         ' 
@@ -232,7 +232,7 @@ Partial Class Monitoring_Wolf_Anzahl
         txtBemerkung.IsSorted = False
         txtBemerkung.Name = "txtBemerkung"
         txtBemerkung.TabIndex = 12
-        txtBemerkung.Type = Standard.Controls.DevEx.Eingabe.eType.Integer
+        txtBemerkung.Type = Standard.Controls.DevEx.Eingabe.eType.Textbox
         ' 
         ' Root
         ' 

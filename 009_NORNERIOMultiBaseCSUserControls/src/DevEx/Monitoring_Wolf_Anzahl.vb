@@ -98,7 +98,7 @@ Public Class Monitoring_Wolf_Anzahl
                 popupFields.Clear()
                 popupFields.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Einheit))
                 With txtEinheit
-                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.NumericTokens
+                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
 
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Einheit), _

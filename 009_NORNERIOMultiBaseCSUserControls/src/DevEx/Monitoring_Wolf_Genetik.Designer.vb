@@ -95,7 +95,7 @@ Partial Class Monitoring_Wolf_Genetik
         Me.txtStatusGenetikprobe.IsSorted = False
         Me.txtStatusGenetikprobe.Name = "txtStatusGenetikprobe"
         Me.txtStatusGenetikprobe.TabIndex = 0
-        Me.txtStatusGenetikprobe.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Combo
+        Me.txtStatusGenetikprobe.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtGenetikprobe
         '
@@ -105,7 +105,7 @@ Partial Class Monitoring_Wolf_Genetik
         Me.txtGenetikprobe.IsSorted = False
         Me.txtGenetikprobe.Name = "txtGenetikprobe"
         Me.txtGenetikprobe.TabIndex = 1
-        Me.txtGenetikprobe.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Combo
+        Me.txtGenetikprobe.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtGenetikID
         '
@@ -116,7 +116,7 @@ Partial Class Monitoring_Wolf_Genetik
         Me.txtGenetikID.MaxLength = 4000
         Me.txtGenetikID.Name = "txtGenetikID"
         Me.txtGenetikID.TabIndex = 2
-        Me.txtGenetikID.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+        Me.txtGenetikID.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'txtProtokollNr
         '
@@ -127,7 +127,7 @@ Partial Class Monitoring_Wolf_Genetik
         Me.txtProtokollNr.MaxLength = 4000
         Me.txtProtokollNr.Name = "txtProtokollNr"
         Me.txtProtokollNr.TabIndex = 3
-        Me.txtProtokollNr.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+        Me.txtProtokollNr.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'txtAnzahlProben
         '
@@ -138,7 +138,7 @@ Partial Class Monitoring_Wolf_Genetik
         Me.txtAnzahlProben.IsSorted = False
         Me.txtAnzahlProben.Name = "txtAnzahlProben"
         Me.txtAnzahlProben.TabIndex = 4
-        Me.txtAnzahlProben.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+        Me.txtAnzahlProben.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'txtKoerperstellen
         '
@@ -149,7 +149,7 @@ Partial Class Monitoring_Wolf_Genetik
         Me.txtKoerperstellen.MaxLength = 4000
         Me.txtKoerperstellen.Name = "txtKoerperstellen"
         Me.txtKoerperstellen.TabIndex = 5
-        Me.txtKoerperstellen.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+        Me.txtKoerperstellen.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'txtIndividuum
         '
@@ -160,7 +160,7 @@ Partial Class Monitoring_Wolf_Genetik
         Me.txtIndividuum.MaxLength = 4000
         Me.txtIndividuum.Name = "txtIndividuum"
         Me.txtIndividuum.TabIndex = 6
-        Me.txtIndividuum.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+        Me.txtIndividuum.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'txtHaplotyp
         '
@@ -170,7 +170,7 @@ Partial Class Monitoring_Wolf_Genetik
         Me.txtHaplotyp.IsSorted = False
         Me.txtHaplotyp.Name = "txtHaplotyp"
         Me.txtHaplotyp.TabIndex = 7
-        Me.txtHaplotyp.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Combo
+        Me.txtHaplotyp.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtVater
         '
@@ -181,7 +181,7 @@ Partial Class Monitoring_Wolf_Genetik
         Me.txtVater.MaxLength = 4000
         Me.txtVater.Name = "txtVater"
         Me.txtVater.TabIndex = 8
-        Me.txtVater.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+        Me.txtVater.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'txtMutter
         '
@@ -192,7 +192,7 @@ Partial Class Monitoring_Wolf_Genetik
         Me.txtMutter.MaxLength = 4000
         Me.txtMutter.Name = "txtMutter"
         Me.txtMutter.TabIndex = 9
-        Me.txtMutter.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+        Me.txtMutter.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'txtErgebnis
         '
@@ -203,7 +203,7 @@ Partial Class Monitoring_Wolf_Genetik
         Me.txtErgebnis.MaxLength = 4000
         Me.txtErgebnis.Name = "txtErgebnis"
         Me.txtErgebnis.TabIndex = 10
-        Me.txtErgebnis.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+        Me.txtErgebnis.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'txtBemerkung
         '
@@ -215,7 +215,7 @@ Partial Class Monitoring_Wolf_Genetik
         Me.txtBemerkung.MaxLength = 4000
         Me.txtBemerkung.Name = "txtBemerkung"
         Me.txtBemerkung.TabIndex = 11
-        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'Root
         '

@@ -92,7 +92,7 @@ Public Class Monitoring_Wolf_Genetik
             TickFilter.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.CB_Stamm))
 
             With Box
-                .Type = FilterTextBox.eType.Combo
+                .Type = FilterTextBox.eType.DropDown
                 .OwnerForm = Me.ParentForm
                 .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.CB_Stamm, True, 0, eAddInType.Ohne, "ID_Parameter=" & ID_Parameter_, ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.CB_Stamm), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.CB_Stamm), TickFilter)
             End With

@@ -224,7 +224,7 @@ Public Class SearchPlaces
         '** Daten laden
 
         Select Case _App.Database.DBMS
-            Case Standard.BaseClasses.Enums.eDBMS.Oracle
+            Case Standard.BaseClasses.Enums.eDBMS.eOracle
 
                 ' ROWNUM is applied in the outer query after the inner ORDER BY, so the first 100
                 ' names alphabetically are kept rather than 100 arbitrary rows sorted afterwards.
@@ -240,7 +240,7 @@ Public Class SearchPlaces
                                                                        _App.Database.CommandTimeOut, False,
                                                                        _App.Database.OLEDBTransaction)
 
-            Case Standard.BaseClasses.Enums.eDBMS.MySQL, Standard.BaseClasses.Enums.eDBMS.PostgreSQL
+            Case Standard.BaseClasses.Enums.eDBMS.eMySQL, Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
 
                 _DataSet_Ortssuche = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection,
                                                                        "SELECT ID_Ortssuche AS ID_Ortssuche, Land AS Land, " &

@@ -101,8 +101,8 @@ Partial Class Shape_Info
         Me.GridGroupingControl.AccessibleRole = System.Windows.Forms.AccessibleRole.Table
         Me.GridGroupingControl.AllowUserResizeRows = False
         Me.GridGroupingControl.BildlaufSenkrecht = NORNERIO.Standard.Controls.DevEx.GridEx.eBildlauf.Immer
-        Me.GridGroupingControl.BildlaufWaagerecht = NORNERIO.Standard.Controls.DevEx.GridEx.eBildlauf.Nie
-        Me.GridGroupingControl.BreiteAusfuellen = NORNERIO.Standard.Controls.DevEx.GridEx.eBreiteAusfuellen.Unterste_Stufe
+        Me.GridGroupingControl.BildlaufWaagerecht = NORNERIO.Standard.Controls.DevEx.GridEx.eBildlauf.Aus
+        Me.GridGroupingControl.BreiteAusfuellen = NORNERIO.Standard.Controls.DevEx.GridEx.eBreiteAusfuellen.Nie
         Me.GridGroupingControl.Dock = System.Windows.Forms.DockStyle.Fill
         Me.GridGroupingControl.InternContextmenuOnHeaders_Enabled = False
         Me.GridGroupingControl.IsCanEditCell = False

@@ -110,8 +110,8 @@ Public Class Shape_Info
             ' --- Sonstige --------------------------------------------------------
             .AllowUserResizeColumns = True
             .AllowUserResizeRows = False
-            .BreiteAusfuellen = GridEx.eBreiteAusfuellen.Unterste_Stufe
-            .BildlaufWaagerecht = GridEx.eBildlauf.Nie
+            .BreiteAusfuellen = GridEx.eBreiteAusfuellen.Nie
+            .BildlaufWaagerecht = GridEx.eBildlauf.Aus
             .BildlaufSenkrecht = GridEx.eBildlauf.Immer
             .IsReadOnly = True
             .Visible = True

@@ -359,7 +359,7 @@ Partial Public Class Zusatzmodule
     Private Sub SetGridOptions()
 
         With GridGroupingControl
-            .FilterBarModus = Standard.Controls.DevEx.GridEx.eFilterBarModus.ohne
+            .FilterBarModus = Standard.Controls.DevEx.GridEx.eFilterBarModus.Simple
             .IsShowFilterBar = False
             ' Display options are reread from the application settings on every fill, so changed
             ' settings take effect on the next refresh.
@@ -368,8 +368,8 @@ Partial Public Class Zusatzmodule
             .ListItemSize = _App.Optionen.ViewSettings.ListItemSize
             .ListItemFont = _App.Optionen.ViewSettings.ListItemFont
 
-            .BildlaufWaagerecht = Standard.Controls.DevEx.GridEx.eBildlauf.Raster
-            .BildlaufSenkrecht = Standard.Controls.DevEx.GridEx.eBildlauf.Raster
+            .BildlaufWaagerecht = Standard.Controls.DevEx.GridEx.eBildlauf.BeiBedarf
+            .BildlaufSenkrecht = Standard.Controls.DevEx.GridEx.eBildlauf.BeiBedarf
 
             ' The observation list is display-only.
             .IsReadOnly = True

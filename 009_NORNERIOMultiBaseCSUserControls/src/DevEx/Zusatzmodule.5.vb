@@ -183,7 +183,7 @@ Namespace DevEx
             Case 3
                AddInType = D.eAddInType.Biber
             Case 0
-               AddInType = D.eAddInType.Alle
+               AddInType = D.eAddInType.Unbekannt
 
             Case 103
                DetailModus = eDetailModus.Biberrevierdetails

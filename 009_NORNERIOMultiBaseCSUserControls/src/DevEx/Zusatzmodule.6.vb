@@ -281,13 +281,13 @@ Namespace DevEx
             ' CanAddBeobachtung is read once, so every entry is enabled or disabled the same way.
             Dim CanAdd As Boolean = CanAddBeobachtung
 
-            _MenuHelferBeobachtungGroupBasisen.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Amphibien).Visible = (AddInType = clsEnums.eAddInType.All) OrElse (AddInType = clsEnums.eAddInType.Fauna)
-            _MenuHelferBeobachtungGroupBasisen.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Fische).Visible = (AddInType = clsEnums.eAddInType.All) OrElse (AddInType = clsEnums.eAddInType.Fauna)
-            _MenuHelferBeobachtungGroupBasisen.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Saeugetiere).Visible = (AddInType = clsEnums.eAddInType.All) OrElse (AddInType = clsEnums.eAddInType.Fauna)
-            _MenuHelferBeobachtungGroupBasisen.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Voegel).Visible = (AddInType = clsEnums.eAddInType.All) OrElse (AddInType = clsEnums.eAddInType.Fauna)
-            _MenuHelferBeobachtungGroupBasisen.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Wirbellose).Visible = (AddInType = clsEnums.eAddInType.All) OrElse (AddInType = clsEnums.eAddInType.Fauna)
-            _MenuHelferBeobachtungGroupBasisen.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Pflanzen).Visible = (AddInType = clsEnums.eAddInType.All)
-            _MenuHelferBeobachtungGroupBasisen.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Pilze).Visible = (AddInType = clsEnums.eAddInType.All)
+            _MenuHelferBeobachtungGroupBasisen.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Amphibien).Visible = (AddInType = clsEnums.eAddInType.Unbekannt) OrElse (AddInType = clsEnums.eAddInType.Fauna)
+            _MenuHelferBeobachtungGroupBasisen.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Fische).Visible = (AddInType = clsEnums.eAddInType.Unbekannt) OrElse (AddInType = clsEnums.eAddInType.Fauna)
+            _MenuHelferBeobachtungGroupBasisen.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Saeugetiere).Visible = (AddInType = clsEnums.eAddInType.Unbekannt) OrElse (AddInType = clsEnums.eAddInType.Fauna)
+            _MenuHelferBeobachtungGroupBasisen.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Voegel).Visible = (AddInType = clsEnums.eAddInType.Unbekannt) OrElse (AddInType = clsEnums.eAddInType.Fauna)
+            _MenuHelferBeobachtungGroupBasisen.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Wirbellose).Visible = (AddInType = clsEnums.eAddInType.Unbekannt) OrElse (AddInType = clsEnums.eAddInType.Fauna)
+            _MenuHelferBeobachtungGroupBasisen.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Pflanzen).Visible = (AddInType = clsEnums.eAddInType.Unbekannt)
+            _MenuHelferBeobachtungGroupBasisen.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Pilze).Visible = (AddInType = clsEnums.eAddInType.Unbekannt)
             _MenuHelferBeobachtungGroupBasisen.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Brutplatz).Visible = (AddInType = clsEnums.eAddInType.Brutplatz)
             _MenuHelferBeobachtungGroupBasisen.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Schlafplatz).Visible = (AddInType = clsEnums.eAddInType.Brutplatz)
             _MenuHelferBeobachtungGroupBasisen.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Biber).Visible = (AddInType = clsEnums.eAddInType.Biber)

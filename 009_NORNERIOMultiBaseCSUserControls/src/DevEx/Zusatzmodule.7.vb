@@ -126,13 +126,13 @@ Partial Public Class Zusatzmodule
         ' Alle and Artbeobachtungen show the five animal groups, plants and fungi only Alle, and
         ' breeding and roost sites only BrutSchlafplaetze. Any other type shows none of these
         ' entries.
-        _MenuHelferBeobachtungGroupBasisenNegativ.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Amphibien_Negativ).Visible = (AddInType = clsEnums.eAddInType.Alle) OrElse (AddInType = clsEnums.eAddInType.Artbeobachtungen)
-        _MenuHelferBeobachtungGroupBasisenNegativ.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Fische_Negativ).Visible = (AddInType = clsEnums.eAddInType.Alle) OrElse (AddInType = clsEnums.eAddInType.Artbeobachtungen)
-        _MenuHelferBeobachtungGroupBasisenNegativ.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Saeugetiere_Negativ).Visible = (AddInType = clsEnums.eAddInType.Alle) OrElse (AddInType = clsEnums.eAddInType.Artbeobachtungen)
-        _MenuHelferBeobachtungGroupBasisenNegativ.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Voegel_Negativ).Visible = (AddInType = clsEnums.eAddInType.Alle) OrElse (AddInType = clsEnums.eAddInType.Artbeobachtungen)
-        _MenuHelferBeobachtungGroupBasisenNegativ.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Wirbellose_Negativ).Visible = (AddInType = clsEnums.eAddInType.Alle) OrElse (AddInType = clsEnums.eAddInType.Artbeobachtungen)
-        _MenuHelferBeobachtungGroupBasisenNegativ.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Pflanzen_Negativ).Visible = (AddInType = clsEnums.eAddInType.Alle)
-        _MenuHelferBeobachtungGroupBasisenNegativ.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Pilze_Negativ).Visible = (AddInType = clsEnums.eAddInType.Alle)
+        _MenuHelferBeobachtungGroupBasisenNegativ.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Amphibien_Negativ).Visible = (AddInType = clsEnums.eAddInType.Unbekannt) OrElse (AddInType = clsEnums.eAddInType.Artbeobachtungen)
+        _MenuHelferBeobachtungGroupBasisenNegativ.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Fische_Negativ).Visible = (AddInType = clsEnums.eAddInType.Unbekannt) OrElse (AddInType = clsEnums.eAddInType.Artbeobachtungen)
+        _MenuHelferBeobachtungGroupBasisenNegativ.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Saeugetiere_Negativ).Visible = (AddInType = clsEnums.eAddInType.Unbekannt) OrElse (AddInType = clsEnums.eAddInType.Artbeobachtungen)
+        _MenuHelferBeobachtungGroupBasisenNegativ.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Voegel_Negativ).Visible = (AddInType = clsEnums.eAddInType.Unbekannt) OrElse (AddInType = clsEnums.eAddInType.Artbeobachtungen)
+        _MenuHelferBeobachtungGroupBasisenNegativ.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Wirbellose_Negativ).Visible = (AddInType = clsEnums.eAddInType.Unbekannt) OrElse (AddInType = clsEnums.eAddInType.Artbeobachtungen)
+        _MenuHelferBeobachtungGroupBasisenNegativ.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Pflanzen_Negativ).Visible = (AddInType = clsEnums.eAddInType.Unbekannt)
+        _MenuHelferBeobachtungGroupBasisenNegativ.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Pilze_Negativ).Visible = (AddInType = clsEnums.eAddInType.Unbekannt)
         _MenuHelferBeobachtungGroupBasisenNegativ.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Brutplatz_Negativ).Visible = (AddInType = clsEnums.eAddInType.BrutSchlafplaetze)
         _MenuHelferBeobachtungGroupBasisenNegativ.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Schlafplatz_Negativ).Visible = (AddInType = clsEnums.eAddInType.BrutSchlafplaetze)
         _MenuHelferBeobachtungGroupBasisenNegativ.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Amphibien_Negativ).Enabled = CanAdd
@@ -149,13 +149,13 @@ Partial Public Class Zusatzmodule
     Private Sub BeobachtungGroupBasisenNichtKartiert_BeforePopup(sender As Object, e As EventArgs) Handles _ContextMenu_BeobachtungGroupBasisenNichtKartiert.BeforePopup
         ' Same visibility rules as the negative-record menu, applied to the not-mapped entries.
         Dim CanAdd = CanAddBeobachtung
-        _MenuHelferBeobachtungGroupBasisenNichtKartiert.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Amphibien_NichtKartiert).Visible = (AddInType = clsEnums.eAddInType.Alle) OrElse (AddInType = clsEnums.eAddInType.Artbeobachtungen)
-        _MenuHelferBeobachtungGroupBasisenNichtKartiert.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Fische_NichtKartiert).Visible = (AddInType = clsEnums.eAddInType.Alle) OrElse (AddInType = clsEnums.eAddInType.Artbeobachtungen)
-        _MenuHelferBeobachtungGroupBasisenNichtKartiert.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Saeugetiere_NichtKartiert).Visible = (AddInType = clsEnums.eAddInType.Alle) OrElse (AddInType = clsEnums.eAddInType.Artbeobachtungen)
-        _MenuHelferBeobachtungGroupBasisenNichtKartiert.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Voegel_NichtKartiert).Visible = (AddInType = clsEnums.eAddInType.Alle) OrElse (AddInType = clsEnums.eAddInType.Artbeobachtungen)
-        _MenuHelferBeobachtungGroupBasisenNichtKartiert.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Wirbellose_NichtKartiert).Visible = (AddInType = clsEnums.eAddInType.Alle) OrElse (AddInType = clsEnums.eAddInType.Artbeobachtungen)
-        _MenuHelferBeobachtungGroupBasisenNichtKartiert.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Pflanzen_NichtKartiert).Visible = (AddInType = clsEnums.eAddInType.Alle)
-        _MenuHelferBeobachtungGroupBasisenNichtKartiert.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Pilze_NichtKartiert).Visible = (AddInType = clsEnums.eAddInType.Alle)
+        _MenuHelferBeobachtungGroupBasisenNichtKartiert.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Amphibien_NichtKartiert).Visible = (AddInType = clsEnums.eAddInType.Unbekannt) OrElse (AddInType = clsEnums.eAddInType.Artbeobachtungen)
+        _MenuHelferBeobachtungGroupBasisenNichtKartiert.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Fische_NichtKartiert).Visible = (AddInType = clsEnums.eAddInType.Unbekannt) OrElse (AddInType = clsEnums.eAddInType.Artbeobachtungen)
+        _MenuHelferBeobachtungGroupBasisenNichtKartiert.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Saeugetiere_NichtKartiert).Visible = (AddInType = clsEnums.eAddInType.Unbekannt) OrElse (AddInType = clsEnums.eAddInType.Artbeobachtungen)
+        _MenuHelferBeobachtungGroupBasisenNichtKartiert.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Voegel_NichtKartiert).Visible = (AddInType = clsEnums.eAddInType.Unbekannt) OrElse (AddInType = clsEnums.eAddInType.Artbeobachtungen)
+        _MenuHelferBeobachtungGroupBasisenNichtKartiert.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Wirbellose_NichtKartiert).Visible = (AddInType = clsEnums.eAddInType.Unbekannt) OrElse (AddInType = clsEnums.eAddInType.Artbeobachtungen)
+        _MenuHelferBeobachtungGroupBasisenNichtKartiert.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Pflanzen_NichtKartiert).Visible = (AddInType = clsEnums.eAddInType.Unbekannt)
+        _MenuHelferBeobachtungGroupBasisenNichtKartiert.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Pilze_NichtKartiert).Visible = (AddInType = clsEnums.eAddInType.Unbekannt)
         _MenuHelferBeobachtungGroupBasisenNichtKartiert.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Brutplatz_NichtKartiert).Visible = (AddInType = clsEnums.eAddInType.BrutSchlafplaetze)
         _MenuHelferBeobachtungGroupBasisenNichtKartiert.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Schlafplatz_NichtKartiert).Visible = (AddInType = clsEnums.eAddInType.BrutSchlafplaetze)
         _MenuHelferBeobachtungGroupBasisenNichtKartiert.Eintrag(cMenu_BeobachtungGroupBasis_AddNew_Amphibien_NichtKartiert).Enabled = CanAdd

@@ -485,7 +485,7 @@ Partial Class Zusatzmodule
         Me.GridGroupingControl.AllowUserResizeRows = False
         Me.GridGroupingControl.AppTitle = ""
         Me.GridGroupingControl.ColumnMinWidth = 100
-        Me.GridGroupingControl.FilterBarModus = Standard.Controls.DevEx.GridEx.eFilterBarModus.NurAnzeigen
+        Me.GridGroupingControl.FilterBarModus = Standard.Controls.DevEx.GridEx.eFilterBarModus.WennSichtbar
         Me.GridGroupingControl.InternContextmenuOnHeaders_Enabled = False
         Me.GridGroupingControl.InternContextmenuOnHeaders_ShowColumnSchema = False
         Me.GridGroupingControl.InternContextmenuOnHeaders_ShowColumnSelector = False

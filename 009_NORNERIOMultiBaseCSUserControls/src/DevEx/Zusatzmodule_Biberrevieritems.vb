@@ -260,17 +260,17 @@ Public Class Zusatzmodule_Biberrevieritems
                 If GridGroupingControl.AnzahlAusgewaehlt <> 1 Then Return
                 Dim GUID_Ort = FormatGUID_Std(NZ(GridGroupingControl.AusgewaehlterWert(0, "GUID_Ort"), "").ToString)
                 If GUID_Empty(GUID_Ort) Then Return
-                RaiseEvent Journal_AddItem(GUID_Ort, clsEnums.eOrtJournalType.Gefaehrdungen)
+                RaiseEvent Journal_AddItem(GUID_Ort, clsEnums.eOrtJournalType.Gefaehrung)
             Case cMenu_DataGrid_AddItem_Konflikte
                 If GridGroupingControl.AnzahlAusgewaehlt <> 1 Then Return
                 Dim GUID_Ort = FormatGUID_Std(NZ(GridGroupingControl.AusgewaehlterWert(0, "GUID_Ort"), "").ToString)
                 If GUID_Empty(GUID_Ort) Then Return
-                RaiseEvent Journal_AddItem(GUID_Ort, clsEnums.eOrtJournalType.Konflikte)
+                RaiseEvent Journal_AddItem(GUID_Ort, clsEnums.eOrtJournalType.Konflikt)
             Case cMenu_DataGrid_AddItem_Massnahmen
                 If GridGroupingControl.AnzahlAusgewaehlt <> 1 Then Return
                 Dim GUID_Ort = FormatGUID_Std(NZ(GridGroupingControl.AusgewaehlterWert(0, "GUID_Ort"), "").ToString)
                 If GUID_Empty(GUID_Ort) Then Return
-                RaiseEvent Journal_AddItem(GUID_Ort, clsEnums.eOrtJournalType.Massnahmen)
+                RaiseEvent Journal_AddItem(GUID_Ort, clsEnums.eOrtJournalType.Massnahme)
 
         End Select
     End Sub

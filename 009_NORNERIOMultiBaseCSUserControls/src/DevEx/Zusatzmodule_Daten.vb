@@ -81,12 +81,12 @@ Public Class Zusatzmodule_Daten
 
 		txtOrtsbezeichnung.Value = Ort.Ortsbezeichnung
 		txtGewaesser.Value = Ort.Gewaesser
-		txtGewaessertyp.Value = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Gewaessertyp, CType(Ort.ID_Gewaessertyp, String), clsEnums.eSprache.Deutsch)
-		txtLandschaftstyp.Value = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Landschaftstyp, CType(Ort.ID_Landschaftstyp, String), clsEnums.eSprache.Deutsch)
+		txtGewaessertyp.Value = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Gewaessertyp, CType(Ort.ID_Gewaessertyp, String), clsEnums.eSprache.German)
+		txtLandschaftstyp.Value = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Landschaftstyp, CType(Ort.ID_Landschaftstyp, String), clsEnums.eSprache.German)
 		txtBemerkung.Value = Ort.Bemerkung
 		txtNummer.Value = Ort.Nummer
-		txtNaturraum.Value = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Naturraum, CType(Ort.ID_Naturraum, String), clsEnums.eSprache.Deutsch)
-		txtEinzugsgebiet.Value = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Naturraum, CType(Ort.ID_Einzugsgebiet, String), clsEnums.eSprache.Deutsch)
+		txtNaturraum.Value = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Naturraum, CType(Ort.ID_Naturraum, String), clsEnums.eSprache.German)
+		txtEinzugsgebiet.Value = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Naturraum, CType(Ort.ID_Einzugsgebiet, String), clsEnums.eSprache.German)
 
 		ResumeLayout()
 	End Sub
@@ -97,10 +97,10 @@ Public Class Zusatzmodule_Daten
 		itemNummer.Text = "Nummer"
 		itemOrtsbezeichnung.Text = "Fundort"
 		Select Case AddInType
-			Case clsEnums.eAddInType.Reviere
+			Case clsEnums.eAddInType.Biber
 				itemNummer.Text = "Reviernummer"
 				itemOrtsbezeichnung.Text = "Biberrevier"
-			Case clsEnums.eAddInType.Winterquartiere
+			Case clsEnums.eAddInType.Fledermaus
 				itemNummer.Text = "Quartiernummer"
 				itemOrtsbezeichnung.Text = "Quartiername"
 		End Select

@@ -90,7 +90,7 @@ Partial Class Zusatzmodule_Daten_Gewoelle
         Me.txtOrtsbezeichnung.Name = "txtOrtsbezeichnung"
         Me.txtOrtsbezeichnung.Size = New System.Drawing.Size(396, 21)
         Me.txtOrtsbezeichnung.TabIndex = 0
-        Me.txtOrtsbezeichnung.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Standard
+        Me.txtOrtsbezeichnung.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'txtDatum
         '
@@ -136,7 +136,7 @@ Partial Class Zusatzmodule_Daten_Gewoelle
         Me.txtBeobachter.SearchInValueMember = True
         Me.txtBeobachter.Size = New System.Drawing.Size(396, 22)
         Me.txtBeobachter.TabIndex = 3
-        Me.txtBeobachter.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.ICD_Code_Search
+        Me.txtBeobachter.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtBestimmer
         '
@@ -150,7 +150,7 @@ Partial Class Zusatzmodule_Daten_Gewoelle
         Me.txtBestimmer.SearchInValueMember = True
         Me.txtBestimmer.Size = New System.Drawing.Size(396, 22)
         Me.txtBestimmer.TabIndex = 4
-        Me.txtBestimmer.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.ICD_Code_Search
+        Me.txtBestimmer.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtBeutegreifer
         '
@@ -164,7 +164,7 @@ Partial Class Zusatzmodule_Daten_Gewoelle
         Me.txtBeutegreifer.SearchInValueMember = True
         Me.txtBeutegreifer.Size = New System.Drawing.Size(396, 22)
         Me.txtBeutegreifer.TabIndex = 5
-        Me.txtBeutegreifer.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.ICD_Code_Search
+        Me.txtBeutegreifer.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtSammlung
         '
@@ -178,7 +178,7 @@ Partial Class Zusatzmodule_Daten_Gewoelle
         Me.txtSammlung.SearchInValueMember = True
         Me.txtSammlung.Size = New System.Drawing.Size(396, 22)
         Me.txtSammlung.TabIndex = 6
-        Me.txtSammlung.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.ICD_Code_Search
+        Me.txtSammlung.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtHerkunft
         '
@@ -192,7 +192,7 @@ Partial Class Zusatzmodule_Daten_Gewoelle
         Me.txtHerkunft.SearchInValueMember = True
         Me.txtHerkunft.Size = New System.Drawing.Size(396, 22)
         Me.txtHerkunft.TabIndex = 7
-        Me.txtHerkunft.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.ICD_Code_Search
+        Me.txtHerkunft.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtBemerkung
         '

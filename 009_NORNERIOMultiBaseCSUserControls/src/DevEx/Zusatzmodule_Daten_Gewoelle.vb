@@ -623,7 +623,7 @@ Public Class Zusatzmodule_Daten_Gewoelle
                 Columns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.tblComboBesucher))
 
                 With txtBeobachter
-                    .Type = FilterTextBox.eType.NameFromDLookup
+                    .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.tblComboBesucher, True),
                                             _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.tblComboBesucher),
@@ -659,7 +659,7 @@ Public Class Zusatzmodule_Daten_Gewoelle
                 Columns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.tblComboBesucher))
 
                 With txtBestimmer
-                    .Type = FilterTextBox.eType.NameFromDLookup
+                    .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.tblComboBesucher, True),
                                             _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.tblComboBesucher),
@@ -695,7 +695,7 @@ Public Class Zusatzmodule_Daten_Gewoelle
                 Columns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.tblComboSammlung))
 
                 With txtSammlung
-                    .Type = FilterTextBox.eType.NameFromDLookup
+                    .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.tblComboSammlung, True),
                                             _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.tblComboSammlung),
@@ -731,7 +731,7 @@ Public Class Zusatzmodule_Daten_Gewoelle
                 Columns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.tblComboHerkunft))
 
                 With txtHerkunft
-                    .Type = FilterTextBox.eType.NameFromDLookup
+                    .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.tblComboHerkunft, True),
                                             _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.tblComboHerkunft),
@@ -769,7 +769,7 @@ Public Class Zusatzmodule_Daten_Gewoelle
                 Columns.Add(sVisibleColumn)
 
                 With txtBeutegreifer
-                    .Type = FilterTextBox.eType.NameFromDLookup
+                    .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.dtHubschrauber_Beutegreifer, True),
                                            sVisibleColumn,

@@ -89,7 +89,7 @@ Public Class Zusatzmodule_Daten_Grossvoegel
         txtRegion.Value = _Ort.Region
 
         ' Needs Application to be set, since the caretaker is looked up through it by GUID.
-        txtBetreuer.Value = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Mitarbeiter, _Ort.GUID_Betreuer, clsEnums.eSprache.Wiss)
+        txtBetreuer.Value = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Beobachter, _Ort.GUID_Betreuer, clsEnums.eSprache.German)
 
         txtBemerkung.Value = _Ort.Bemerkung
 

@@ -72,27 +72,27 @@ Namespace DevEx
       Dim strWGS84 = ""
 
       _Coordinate = New Coordinate(xWGS84, yWGS84)
-      _EPSG = clsCoordinateSystems.eKnownEPSGSystems.WGS84
+      _EPSG = clsCoordinateSystems.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84
       ' A point at exactly (0,0) counts as having no coordinate, and both fields stay empty.
       If _Coordinate.X <> 0 Or _Coordinate.Y <> 0 Then
         ' MapControl is anpolutely in WGS84. But we have to treg this XY as in our own EPSG. So calculate them to the real EPSG. If no coordinate transformation can done between WGS84 and user specified EPSG, to transfororm the coordinates to WGS84, and set GUI elements to the pure WGS84 content.
-        If _App.Optionen.ViewSettings.EPSG <> clsCoordinateSystems.eKnownEPSGSystems.WGS84 Then
+        If _App.Optionen.ViewSettings.EPSG <> clsCoordinateSystems.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84 Then
           ' We do not need to transfer coordinates from WGS84 to WGS84 coordinate system
           _App.NetObjects.CoordSys.FromEPSG(_App.Optionen.ViewSettings.EPSG)
           ' A point outside the target system's extended bounds is not projected. It is shown in
           ' WGS84 with the " (WGS84)" suffix.
           If _App.NetObjects.CoordSys.IsInBoundsExtendedWGS84(_Coordinate.X, _Coordinate.Y) Then
-            If Not _App.NetObjects.Projection.ProjectPoint(_Coordinate.X, _Coordinate.Y, clsCoordinateSystems.eKnownEPSGSystems.WGS84, _App.Optionen.ViewSettings.EPSG) Then
+            If Not _App.NetObjects.Projection.ProjectPoint(_Coordinate.X, _Coordinate.Y, clsCoordinateSystems.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84, _App.Optionen.ViewSettings.EPSG) Then
               ' If projection fails, the coordinate is rebuilt from the inputs so the fallback
               ' shows the plain WGS84 values.
               _Coordinate = New Coordinate(xWGS84, yWGS84)
-              _EPSG = clsCoordinateSystems.eKnownEPSGSystems.WGS84
+              _EPSG = clsCoordinateSystems.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84
               strWGS84 = " (WGS84)"
             Else
               _EPSG = _App.Optionen.ViewSettings.EPSG
             End If
           Else
-            _EPSG = clsCoordinateSystems.eKnownEPSGSystems.WGS84
+            _EPSG = clsCoordinateSystems.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84
             strWGS84 = " (WGS84)"
           End If
         End If
@@ -103,9 +103,9 @@ Namespace DevEx
         txtX.AccessibleName = itemX.Text
         txtY.AccessibleName = itemY.Text
         Select Case _EPSG
-          Case 4178, 4258, 4314, clsCoordinateSystems.eKnownEPSGSystems.WGS84
-            txtX.Value = _App.NetObjects.GISFunctions.Dezimalgrad2GradString_Ex(xWGS84, _App.Optionen.ViewSettings.Notation, False) & strWGS84
-            txtY.Value = _App.NetObjects.GISFunctions.Dezimalgrad2GradString_Ex(yWGS84, _App.Optionen.ViewSettings.Notation, True) & strWGS84
+          Case 4178, 4258, 4314, clsCoordinateSystems.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84
+            txtX.Value = _App.NetObjects.GISFunctions.Dezimalgrad2GradString_Ex(xWGS84, _App.Optionen.ViewSettings.Notation, False, False) & strWGS84
+            txtY.Value = _App.NetObjects.GISFunctions.Dezimalgrad2GradString_Ex(yWGS84, _App.Optionen.ViewSettings.Notation, True, False) & strWGS84
           Case Else
             If _App.NetObjects.CoordSystems.HasDecimals(_EPSG) Then
               ' Rounds to 8 places and forces a comma separator whatever the culture, e.g.
@@ -163,7 +163,7 @@ Namespace DevEx
         txtMTB.Value = ""
       End If
 
-      txtToleranz.Value = _App.NetObjects.MemoryData.GetValue(BaseClasses.clsMemoryData.eMemoryDataType.CoordinateTolerance, Ort.ID_Toleranz, BaseClasses.clsEnums.eSprache.Deutsch)
+      txtToleranz.Value = _App.NetObjects.MemoryData.GetValue(BaseClasses.clsMemoryData.eMemoryDataType.Toleranz, Ort.ID_Toleranz, BaseClasses.clsEnums.eSprache.German)
 
       txtRegion.Value = Ort.Region
       txtBiotop.Value = Ort.Biotop

@@ -40,7 +40,7 @@ Partial Class Zusatzmodule_Dokumentation
 		GridGroupingControl.AppTitle = ""
 		GridGroupingControl.ColumnMinWidth = 100
 		GridGroupingControl.Dock = DockStyle.Fill
-		GridGroupingControl.FilterBarModus = NORNERIO.Standard.Controls.DevEx.GridEx.eFilterBarModus.eFB_AutoHideAndAllowAnzeigen
+		GridGroupingControl.FilterBarModus = NORNERIO.Standard.Controls.DevEx.GridEx.eFilterBarModus.WennSichtbar
 		GridGroupingControl.InternContextmenuOnHeaders_Enabled = False
 		GridGroupingControl.InternContextmenuOnHeaders_ShowColumnSchema = False
 		GridGroupingControl.InternContextmenuOnHeaders_ShowColumnSelector = False

@@ -40,7 +40,7 @@ Partial Class Zusatzmodule_Journal
         GridGroupingControl.AppTitle = ""
         GridGroupingControl.ColumnMinWidth = 100
         GridGroupingControl.Dock = Windows.Forms.DockStyle.Fill
-        GridGroupingControl.FilterBarModus = Standard.Controls.DevEx.GridEx.eFilterBarModus.FilterNurMarkierteSpalten
+        GridGroupingControl.FilterBarModus = Standard.Controls.DevEx.GridEx.eFilterBarModus.Extended
         GridGroupingControl.InternContextmenuOnHeaders_Enabled = False
         GridGroupingControl.InternContextmenuOnHeaders_ShowColumnSchema = False
         GridGroupingControl.InternContextmenuOnHeaders_ShowColumnSelector = False

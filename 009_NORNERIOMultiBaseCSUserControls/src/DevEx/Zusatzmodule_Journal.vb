@@ -61,11 +61,11 @@ Public Class Zusatzmodule_Journal
 
             If _DataTable Is Nothing Then
                 Select Case ID_JournalTyp
-                    Case eOrtJournalType.Gefaehrdungen
+                    Case eOrtJournalType.Gefaehrung
                         _DataTable = _Ort.Gefaehrdungen(AddChildOrte).Tables(0)
-                    Case eOrtJournalType.Konflikte
+                    Case eOrtJournalType.Konflikt
                         _DataTable = _Ort.Konflikte(AddChildOrte).Tables(0)
-                    Case eOrtJournalType.Massnahmen
+                    Case eOrtJournalType.Massnahme
                         _DataTable = _Ort.Massnahmen(AddChildOrte).Tables(0)
                 End Select
             End If

@@ -44,7 +44,7 @@ Public Class frmAnzahlSchnelleingabe
 
     Private Sub ShowHelp()
         ' The caller must assign Application before help is requested; this form never sets it.
-        Application.System.ShowHelp(eHelpContext.SchnelleingabeAnzahl, "Schnelleingabe_Anzahl")
+        Application.System.ShowHelp(eHelpContext.Eingabe_Beobachtung_erfassen, "Schnelleingabe_Anzahl")
     End Sub
 
 #End Region
@@ -74,7 +74,7 @@ Public Class frmAnzahlSchnelleingabe
     Private Sub frmAnzahlSchnelleingabe_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         ' Focus is set in Shown rather than Load, since a control takes focus only once the form
         ' is visible.
-        txtAnzahl.FocusEditor()
+        txtAnzahl.Focus()
     End Sub
 
 #End Region

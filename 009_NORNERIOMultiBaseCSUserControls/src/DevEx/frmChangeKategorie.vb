@@ -61,15 +61,15 @@ Public Class frmChangeKategorie
 
         With Me.cboNewKategorie
             .Clear()
-            .AddItem(CInt(eKategorie.ZWAmphibienReptilien).ToString, "Amphibien/Reptilien")
-            .AddItem(CInt(eKategorie.ZWFische).ToString, "Fische")
-            .AddItem(CInt(eKategorie.ZWSaeugetiere).ToString, "Säugetiere")
-            .AddItem(CInt(eKategorie.ZWVoegel).ToString, "Vögel")
-            .AddItem(CInt(eKategorie.ZWWirbellose).ToString, "Wirbellose")
-            .AddItem(CInt(eKategorie.ZWPflanzen).ToString, "Pflanzen")
-            .AddItem(CInt(eKategorie.ZWPilze).ToString, "Pilze")
+            .AddItem(CInt(eKategorie.Amphibien_Reptilien).ToString, "Amphibien/Reptilien")
+            .AddItem(CInt(eKategorie.Fische).ToString, "Fische")
+            .AddItem(CInt(eKategorie.Saeugetiere).ToString, "Säugetiere")
+            .AddItem(CInt(eKategorie.Voegel).ToString, "Vögel")
+            .AddItem(CInt(eKategorie.Wirbellose).ToString, "Wirbellose")
+            .AddItem(CInt(eKategorie.Pflanzen).ToString, "Pflanzen")
+            .AddItem(CInt(eKategorie.Pilze).ToString, "Pilze")
             ' This preselection holds until the ID_Kategorie setter replaces it.
-            .Value = CInt(eKategorie.ZWAmphibienReptilien).ToString
+            .Value = CInt(eKategorie.Amphibien_Reptilien).ToString
         End With
 
         _IsInit = True

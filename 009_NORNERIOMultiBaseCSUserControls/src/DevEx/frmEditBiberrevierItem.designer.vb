@@ -149,7 +149,7 @@ Partial Class frmEditBiberrevierItem
         Me.txtOrtsstatus.Name = "txtOrtsstatus"
         Me.txtOrtsstatus.Size = New System.Drawing.Size(402, 22)
         Me.txtOrtsstatus.TabIndex = 2
-        Me.txtOrtsstatus.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Stetig
+        Me.txtOrtsstatus.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtGueltigAb
         '
@@ -201,7 +201,7 @@ Partial Class frmEditBiberrevierItem
         Me.txtBiberrevierdetail.Name = "txtBiberrevierdetail"
         Me.txtBiberrevierdetail.Size = New System.Drawing.Size(402, 22)
         Me.txtBiberrevierdetail.TabIndex = 5
-        Me.txtBiberrevierdetail.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Stetig
+        Me.txtBiberrevierdetail.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtBemerkung
         '

@@ -252,7 +252,7 @@ Partial Class frmEditFile
         Me.txtFreigabe.Name = "txtFreigabe"
         Me.txtFreigabe.Size = New System.Drawing.Size(380, 22)
         Me.txtFreigabe.TabIndex = 6
-        Me.txtFreigabe.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Zahl
+        Me.txtFreigabe.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtAutor
         '
@@ -310,7 +310,7 @@ Partial Class frmEditFile
         Me.txtMotiv.Name = "txtMotiv"
         Me.txtMotiv.Size = New System.Drawing.Size(380, 22)
         Me.txtMotiv.TabIndex = 10
-        Me.txtMotiv.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Zahl
+        Me.txtMotiv.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'txtMotivbeschreibung
         '
@@ -351,7 +351,7 @@ Partial Class frmEditFile
         Me.txtSynchronisation.Name = "txtSynchronisation"
         Me.txtSynchronisation.Size = New System.Drawing.Size(380, 22)
         Me.txtSynchronisation.TabIndex = 13
-        Me.txtSynchronisation.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Zahl
+        Me.txtSynchronisation.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         '
         'Root
         '

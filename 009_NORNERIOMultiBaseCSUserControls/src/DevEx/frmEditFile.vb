@@ -8,7 +8,7 @@ Public Class frmEditFile
 #Region "Variablen und Eigenschaften"
     Private _App As clsApplication
     Private _GUID_File As String = ""
-    Private _File As clsFile = Nothing
+    Private _File As BaseClasses.clsFile = Nothing
     Private _HasSaved As Boolean = False
 
     Public Property IsReadOnly As Boolean = False
@@ -34,17 +34,17 @@ Public Class frmEditFile
         End Get
     End Property
 
-    Public Property File As clsFile
+    Public Property File As BaseClasses.clsFile
         Get
             ' Loaded lazily: the first read builds the clsFile from _GUID_File, and stays Nothing
             ' while no GUID is set.
             If _File Is Nothing AndAlso Not NORNERIO.Standard.Components.clsGlobalFunctions.GUID_Empty(_GUID_File) Then
-                _File = New clsFile(_App, _GUID_File)
+                _File = New BaseClasses.clsFile(_App, _GUID_File)
             End If
 
             Return _File
         End Get
-        Set(value As clsFile)
+        Set(value As BaseClasses.clsFile)
             ' Assigning Nothing is ignored and keeps the current file and GUID.
             If value Is Nothing Then
                 Exit Property
@@ -90,7 +90,7 @@ Public Class frmEditFile
         InitDevExFields.Clear()
         InitDevExFields.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Synchronisation))
         With Me.txtSynchronisation
-            .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Zahl
+            .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
             .OwnerForm = Me.ParentForm
             .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Synchronisation, False),
                          _App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Synchronisation),
@@ -103,7 +103,7 @@ Public Class frmEditFile
         InitDevExFields.Clear()
         InitDevExFields.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Motiv))
         With Me.txtMotiv
-            .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Zahl
+            .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
             .OwnerForm = Me.ParentForm
             .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Motiv, True),
                            _App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Motiv),
@@ -116,7 +116,7 @@ Public Class frmEditFile
         InitDevExFields.Clear()
         InitDevExFields.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Freigabe))
         With Me.txtFreigabe
-            .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Zahl
+            .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
             .OwnerForm = Me.ParentForm
             .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Freigabe, True),
                            _App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Freigabe),
@@ -291,7 +291,7 @@ Public Class frmEditFile
         ' File must be set, or GUID_File must be non-empty, before the form is shown, because
         ' RefreshData reads File directly.
         RefreshData()
-        Me.txtFileURL.FocusEditor()
+        Me.txtFileURL.Focus()
     End Sub
 
     Protected Overrides Sub OnFormClosing(e As System.Windows.Forms.FormClosingEventArgs)

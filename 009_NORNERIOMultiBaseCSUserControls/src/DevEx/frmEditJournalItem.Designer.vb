@@ -142,7 +142,7 @@ Partial Class frmEditJournalItem
         Me.txtDetailTyp.Name = "txtDetailTyp"
         Me.txtDetailTyp.Size = New System.Drawing.Size(394, 22)
         Me.txtDetailTyp.TabIndex = 1
-        Me.txtDetailTyp.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Listbox
+        Me.txtDetailTyp.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDownList
         '
         'txtDatum
         '
@@ -194,7 +194,7 @@ Partial Class frmEditJournalItem
         Me.txtStatusMaßnahme.Name = "txtStatusMaßnahme"
         Me.txtStatusMaßnahme.Size = New System.Drawing.Size(394, 22)
         Me.txtStatusMaßnahme.TabIndex = 4
-        Me.txtStatusMaßnahme.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Listbox
+        Me.txtStatusMaßnahme.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDownList
         '
         'txtKostenMaßnahme
         '

@@ -328,7 +328,7 @@ Partial Public Class frmEditJournalItem
                 clsTaskDialog.ZeigeMeldung(Nothing, "Keine Bezeichnung angegeben",
                                        "Bitte geben Sie eine Bezeichnung für den Eintrag an.",
                                        _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
-                txtBeschreibung.FocusEditor()
+                txtBeschreibung.Focus()
                 Return False
             End If
             If Not SaveData() Then Return False
@@ -375,7 +375,7 @@ Partial Public Class frmEditJournalItem
         Kopfschaltflaechen.Zeigen(grpDateien, cKnopf_FileAdd, Not IsReadOnly)
         Kopfschaltflaechen.Zeigen(grpDateien, cKnopf_FileSelect, Not IsReadOnly)
 
-        txtBeschreibung.FocusEditor()
+        txtBeschreibung.Focus()
 
         txtBemerkung.IsReadOnly = IsReadOnly
         txtBeschreibung.IsReadOnly = IsReadOnly

@@ -135,7 +135,7 @@ Partial Class frmEditKorrekturElement
         txtStatus.Name = "txtStatus"
         txtStatus.Size = New Size(339, 22)
         txtStatus.TabIndex = 2
-        txtStatus.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Auswahl
+        txtStatus.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDownList
         ' 
         ' txtEigentuemer
         ' 

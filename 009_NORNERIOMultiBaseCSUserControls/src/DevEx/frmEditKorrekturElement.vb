@@ -248,8 +248,8 @@ Public Class frmEditKorrekturElement
         DisplayMember.Clear()
         DisplayMember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.KorrekturElementStatus))
         With txtStatus
-            .Type = FilterTextBox.eType.Auswahl
-            .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.KorrekturElementStatus, False, 0, eAddInType.None, "", ""),
+            .Type = FilterTextBox.eType.DropDownList
+            .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.KorrekturElementStatus, False, 0, eAddInType.Unbekannt, "", ""),
                           _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.KorrekturElementStatus),
                           _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.KorrekturElementStatus),
                           DisplayMember)
@@ -449,11 +449,11 @@ Public Class frmEditKorrekturElement
         If txtKorrekturInfo.Value.Trim = "" Then
             clsTaskDialog.ZeigeMeldung(Nothing, "Kein Korrektureintrag angegeben", "Bitte geben Sie den Korrektureintrag an.",
                                        _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
-            txtKorrekturInfo.FocusEditor()
+            txtKorrekturInfo.Focus()
             Return False
         ElseIf Standard.BaseClasses.clsGlobalFunctions.IsNumber(StatusWert) = False Then
             clsTaskDialog.ZeigeMeldung(Nothing, "Kein Status ausgewählt", "Bitte wählen Sie den Status des Korrektureintrags.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
-            txtStatus.FocusEditor()
+            txtStatus.Focus()
             Return False
         ElseIf OracleTextZuLang(txtKorrekturInfo, "Der Korrektureintrag") Then
             Return False
@@ -480,14 +480,14 @@ Public Class frmEditKorrekturElement
     Private Function OracleTextZuLang(Feld As Standard.Controls.DevEx.EingabeTextMemo, Bezeichnung As String) As Boolean
         ' The 4000-character check applies only on Oracle. Other databases rely on the editors'
         ' MaxLength of 4000.
-        If _App.Database.DBMS <> Standard.BaseClasses.Enums.eDBMS.Oracle Then
+        If _App.Database.DBMS <> Standard.BaseClasses.Enums.eDBMS.eOracle Then
             Return False
         ElseIf MultiBaseCS.BaseClasses.clsGlobalFunctions.IsOracleTextZuLang(Feld.Value) = False Then
             Return False
         Else
             clsTaskDialog.ZeigeMeldung(Nothing, "Text zu lang", Bezeichnung & " ist für die Oracle-Datenbank zu lang. Bitte kürzen Sie den Text.",
                                        _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
-            Feld.FocusEditor()
+            Feld.Focus()
             Return True
         End If
     End Function
@@ -655,7 +655,7 @@ Public Class frmEditKorrekturElement
     Private Sub frmEditKorrekturElement_Shown(sender As Object, e As System.EventArgs) Handles Me.Shown
         RefreshData()
 
-        txtKorrekturInfo.FocusEditor()
+        txtKorrekturInfo.Focus()
     End Sub
 
     Private Sub FormFooter_CancelButtonClick() Handles FormFooter.CancelButtonClick

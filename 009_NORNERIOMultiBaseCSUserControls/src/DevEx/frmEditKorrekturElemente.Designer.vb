@@ -90,7 +90,7 @@ Partial Class frmEditKorrekturElemente
         Me.txtStatus.Name = "txtStatus"
         Me.txtStatus.Size = New System.Drawing.Size(339, 22)
         Me.txtStatus.TabIndex = 0
-        Me.txtStatus.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DataList
+        Me.txtStatus.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDownList
         '
         'txtBemerkung
         '

@@ -56,19 +56,19 @@ Public Class frmEditKorrekturElemente
       Exit Sub
     Else
       DisplayMember.Clear()
-      DisplayMember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.ID_Status))
+      DisplayMember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Bearbeitungsstatus))
 
       With txtStatus
-        .Type = Standard.Controls.DevEx.FilterTextBox.eType.DataList
+        .Type = Standard.Controls.DevEx.FilterTextBox.eType.DropDownList
         .OwnerForm = Me.ParentForm
-        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.ID_Status,
+        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Bearbeitungsstatus,
                                                                 False,
                                                                 0,
-                                                                clsEnums.eAddInType.All,
+                                                                clsEnums.eAddInType.Unbekannt,
                                                                 "",
                                                                 ""),
-                  _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.ID_Status),
-                  _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.ID_Status), DisplayMember)
+                  _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Bearbeitungsstatus),
+                  _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Bearbeitungsstatus), DisplayMember)
         .Value = ""
         .Refresh()
       End With
@@ -124,7 +124,7 @@ Public Class frmEditKorrekturElemente
                 Continue For
               Else
                 Dim ErrMessage As String = ""
-                If _App.User.HasRights(clsEnums.eUserRights.ChangeData,
+                If _App.User.HasRights(clsEnums.eUserRights.eEdit,
                                         NZ(dr("GUID_User_Daten"), "").ToString,
                                         ErrMessage,
                                         NZ(dr("GUID_Herkunft"), "").ToString) = False Then
@@ -138,7 +138,7 @@ Public Class frmEditKorrekturElemente
                 Continue For
               Else
                 Dim ErrMessage As String = ""
-                If _App.User.HasRights(clsEnums.eUserRights.ChangeGeometryData,
+                If _App.User.HasRights(clsEnums.eUserRights.eEditOrt,
                                         NZ(dr("GUID_User_Geometrie"), "").ToString,
                                         ErrMessage,
                                         "") = False Then
@@ -205,7 +205,7 @@ Public Class frmEditKorrekturElemente
     ' The remark is written for all entries as soon as it differs from the shared one. With mixed
     ' remarks, leaving the field empty writes nothing.
     If BemerkungNew <> _BemerkungVorher Then
-      SetValues &= "Bemerkung=" & FormatValue(BemerkungNew, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.Unknown, False, False, False) & ", "
+      SetValues &= "Bemerkung=" & FormatValue(BemerkungNew, True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt, False, False, False) & ", "
     End If
 
     ' If nothing changed, no row is written and no change date is touched, but the dialog still

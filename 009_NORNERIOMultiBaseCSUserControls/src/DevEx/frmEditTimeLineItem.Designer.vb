@@ -128,7 +128,7 @@ Partial Class frmEditTimeLineItem
         cboTimeLineTyp.Name = "cboTimeLineTyp"
         cboTimeLineTyp.Size = New Size(394, 22)
         cboTimeLineTyp.TabIndex = 1
-        cboTimeLineTyp.Type = Standard.Controls.DevEx.Eingabe.eType.Combo
+        cboTimeLineTyp.Type = Standard.Controls.DevEx.Eingabe.eType.DropDown
         cboTimeLineTyp.Value = ""
         ' 
         ' txtDatum

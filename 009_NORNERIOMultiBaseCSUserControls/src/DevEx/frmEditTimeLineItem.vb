@@ -224,7 +224,7 @@ Public Class frmEditTimeLineItem
                                            MessageBoxButtons.OK,
                                            MessageBoxIcon.Warning,
                                            MessageBoxDefaultButton.Button1)
-                txtBeschreibung.FocusEditor()
+                txtBeschreibung.Focus()
                 Return False
             End If
             If Not SaveData() Then
@@ -313,7 +313,7 @@ Public Class frmEditTimeLineItem
         Kopfschaltflaechen.Zeigen(grpDateien, cKnopf_FileAdd, Not IsReadOnly)
         Kopfschaltflaechen.Zeigen(grpDateien, cKnopf_FileSelect, Not IsReadOnly)
 
-        txtBeschreibung.FocusEditor()
+        txtBeschreibung.Focus()
 
         ' For a new entry the GUID is still empty here. The viewer gets the real parent after the
         ' first save.
@@ -361,7 +361,7 @@ Public Class frmEditTimeLineItem
                                        MessageBoxButtons.OK,
                                        MessageBoxIcon.Warning,
                                        MessageBoxDefaultButton.Button1)
-            txtBeschreibung.FocusEditor()
+            txtBeschreibung.Focus()
             Return False
         End If
 

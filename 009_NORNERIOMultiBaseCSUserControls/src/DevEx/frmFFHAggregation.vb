@@ -44,9 +44,9 @@ Public Class frmFFHAggregation
             .Columns.Add(New DataColumn("Bewertung", Type.GetType("System.String")))
         End With
 
-        ZeileHinzufuegen(Application.NetObjects.Functions.GetIDKBS(clsEnums.eKBSGruppe.Population), "Gesamtbewertung Zustand Population", Bewertung_Population)
-        ZeileHinzufuegen(Application.NetObjects.Functions.GetIDKBS(clsEnums.eKBSGruppe.Habitatqualitaet), "Gesamtbewertung Zustand Habitatqualität", Bewertung_Habitatqualitaet)
-        ZeileHinzufuegen(Application.NetObjects.Functions.GetIDKBS(clsEnums.eKBSGruppe.Beeintraechtigung), "Gesamtbewertung Beeinträchtigungen", Bewertung_Beeintraechtigung)
+        ZeileHinzufuegen(Application.NetObjects.Functions.GetIDKBS(clsEnums.eKBSGruppe.Gesamtbewertung_Zustand_Population), "Gesamtbewertung Zustand Population", Bewertung_Population)
+        ZeileHinzufuegen(Application.NetObjects.Functions.GetIDKBS(clsEnums.eKBSGruppe.Gesamtbewertung_Zustand_Habitat), "Gesamtbewertung Zustand Habitatqualität", Bewertung_Habitatqualitaet)
+        ZeileHinzufuegen(Application.NetObjects.Functions.GetIDKBS(clsEnums.eKBSGruppe.Gesamtbewertung_Beeinträchtigungen), "Gesamtbewertung Beeinträchtigungen", Bewertung_Beeintraechtigung)
         ' The survey-area row belongs to no criterion group, so it carries -1 as its ID.
         ZeileHinzufuegen(-1, "Gesamtbewertung Untersuchungsgebiet", Bewertung_Gesamtbewertung)
     End Sub
@@ -86,7 +86,7 @@ Public Class frmFFHAggregation
         RefreshDataTable()
 
         With DataGrid_Gesamtbewertung
-            .BreiteAusfuellen = GridEx.eBreiteAusfuellen.SpalteNachFixedColumnWidth
+            .BreiteAusfuellen = GridEx.eBreiteAusfuellen.Nie
             .AllowUserEditColumnPositions = False
             .AllowUserResizeColumns = False
             .AllowUserResizeRows = False
@@ -95,8 +95,8 @@ Public Class frmFFHAggregation
             .IsReadOnly = True
             .IsCanEditCell = False
 
-            .BildlaufSenkrecht = GridEx.eBildlauf.Nie
-            .BildlaufWaagerecht = GridEx.eBildlauf.Nie
+            .BildlaufSenkrecht = GridEx.eBildlauf.Aus
+            .BildlaufWaagerecht = GridEx.eBildlauf.Aus
 
             .FixedColumnWidths_Clear()
             .FixedColumnWidths_Set("Bewertung", 90)

@@ -97,9 +97,9 @@ Public Class frmFFHLRTAggregation
         End With
 
         ' Rows appear in insertion order, because sorting is disabled on both visible columns.
-        ZeileHinzufuegen(Application.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.Habitatstrukturen), "Gesamtbewertung Habitatstrukturen", Bewertung_Habitatstrukturen)
-        ZeileHinzufuegen(Application.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.Arteninventar), "Gesamtbewertung Arteninventar", Bewertung_Arteninventar)
-        ZeileHinzufuegen(Application.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.Beeinträchtigungen), "Gesamtbewertung Beeinträchtigungen", Bewertung_Beeintraechtigung)
+        ZeileHinzufuegen(Application.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.Gesamtbewertung_Habitatstrukturen), "Gesamtbewertung Habitatstrukturen", Bewertung_Habitatstrukturen)
+        ZeileHinzufuegen(Application.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.Gesamtbewertung_Arteninventar), "Gesamtbewertung Arteninventar", Bewertung_Arteninventar)
+        ZeileHinzufuegen(Application.NetObjects.Functions.GetIDKBSLRT(eKBSLRTGruppe.Gesamtbewertung_Beeinträchtigungen), "Gesamtbewertung Beeinträchtigungen", Bewertung_Beeintraechtigung)
         ' -1 marks the study-area row, which belongs to no KBSLRT group.
         ZeileHinzufuegen(-1, "Gesamtbewertung Untersuchungsgebiet", Bewertung_Gesamtbewertung)
 
@@ -155,7 +155,7 @@ Public Class frmFFHLRTAggregation
 
         With DataGrid_Gesamtbewertung
 
-            .BreiteAusfuellen = NORNERIO.Standard.Controls.DevEx.GridEx.eBreiteAusfuellen.AlleSpalten
+            .BreiteAusfuellen = NORNERIO.Standard.Controls.DevEx.GridEx.eBreiteAusfuellen.Verteilt
             .AllowUserEditColumnPositions = False
             .AllowUserResizeColumns = False
             .AllowUserResizeRows = False
@@ -163,16 +163,16 @@ Public Class frmFFHLRTAggregation
             .MultiSelect = False
             .IsReadOnly = True
             .IsCanEditCell = False
-            .BildlaufSenkrecht = NORNERIO.Standard.Controls.DevEx.GridEx.eBildlauf.Nie
-            .BildlaufWaagerecht = NORNERIO.Standard.Controls.DevEx.GridEx.eBildlauf.Nie
+            .BildlaufSenkrecht = NORNERIO.Standard.Controls.DevEx.GridEx.eBildlauf.Aus
+            .BildlaufWaagerecht = NORNERIO.Standard.Controls.DevEx.GridEx.eBildlauf.Aus
 
             .FixedColumnWidths_Clear()
             ' Only the rating column has a fixed width. The criterion column takes the rest of the
             ' grid width.
             .FixedColumnWidths_Set("Bewertung", 90)
 
-            .ListItemSize = Application.Optionen.ViewSettings.ListItemSize
-            .ListItemFont = Application.Optionen.ViewSettings.ListItemFont
+            .ListItemSize = CType(Application.Optionen.ViewSettings.ListItemSize, NORNERIO.Standard.Controls.DevEx.GridEx.eListItemSize)
+            .ListItemFont = CType(Application.Optionen.ViewSettings.ListItemFont, NORNERIO.Standard.Controls.DevEx.GridEx.eListItemFont)
 
             .SetDataSource(_DataTable, False, False)
 

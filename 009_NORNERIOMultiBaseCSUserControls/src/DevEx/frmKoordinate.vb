@@ -113,7 +113,7 @@ Public Class frmKoordinate
         If Not IstZahl(Me.txtX.Value) Then
             clsTaskDialog.ZeigeMeldung(Nothing, "Kein X-Wert angegeben", "Bitte geben Sie für X einen Rechtswert oder eine geographische Länge an.", Me._App.Version.AppTitle, Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Information, Windows.Forms.MessageBoxDefaultButton.Button1)
 
-            Me.txtX.FocusEditor()
+            Me.txtX.Focus()
 
             Return
         End If
@@ -121,7 +121,7 @@ Public Class frmKoordinate
         If Not IstZahl(Me.txtY.Value) Then
             clsTaskDialog.ZeigeMeldung(Nothing, "Kein Y-Wert angegeben", "Bitte geben Sie für Y einen Hochwert oder eine geographische Breite an.", Me._App.Version.AppTitle, Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Information, Windows.Forms.MessageBoxDefaultButton.Button1)
 
-            Me.txtY.FocusEditor()
+            Me.txtY.Focus()
 
             Return
         End If
@@ -132,7 +132,7 @@ Public Class frmKoordinate
     End Sub
 
     Private Sub frmKoordinate_Shown(sender As Object, e As EventArgs) Handles Me.Shown
-        Me.txtX.FocusEditor()
+        Me.txtX.Focus()
     End Sub
 
     Private Sub cmdRasterAssistent_Click(sender As Object, e As EventArgs) Handles cmdRasterAssistent.Click

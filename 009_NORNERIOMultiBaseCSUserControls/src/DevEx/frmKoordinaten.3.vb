@@ -258,7 +258,7 @@ Partial Public Class frmKoordinaten
 					txtRechtswert.Value = CStr(System.Math.Round(coord.X, 0))
 					txtHochwert.Value = CStr(System.Math.Round(coord.Y, 0))
 				End If
-				txtRechtswert.FocusEditor()
+				txtRechtswert.Focus()
 
 			Case 1 'WGS84
 				Dim nEPSG2 As Integer = CInt(cboEPSG2.EPSG)

@@ -406,7 +406,7 @@ Partial Public Class frmKoordinaten
         End If
       End If
     Next
-    txtTK25MTB.Type = Standard.Controls.DevEx.Eingabe.eType.Ganzzahl
+    txtTK25MTB.Type = Standard.Controls.DevEx.Eingabe.eType.Textbox
     txtTK25MTB.IsCheckForListItems = True
 
     txtTK25MTB.Value = lValue
@@ -433,7 +433,7 @@ Partial Public Class frmKoordinaten
         txtLAEAValue.AddItem(lTK.Value, lTK.Value & " - " & lTK.Name, "", Nothing)
       End If
     Next
-    txtLAEAValue.Type = Standard.Controls.DevEx.Eingabe.eType.Zahl
+    txtLAEAValue.Type = Standard.Controls.DevEx.Eingabe.eType.Textbox
     txtLAEAValue.IsCheckForListItems = True
     txtLAEAValue.IsButtonEnabled = False
 

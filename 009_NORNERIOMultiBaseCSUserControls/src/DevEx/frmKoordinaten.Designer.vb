@@ -525,7 +525,7 @@ Partial Class frmKoordinaten
         txtTK25MTB.Name = "txtTK25MTB"
         txtTK25MTB.Size = New Size(468, 22)
         txtTK25MTB.TabIndex = 0
-        txtTK25MTB.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.IsNummerInt
+        txtTK25MTB.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         ' 
         ' optTK25RasterKein
         ' 
@@ -834,7 +834,7 @@ Partial Class frmKoordinaten
         txtLAEAValue.Name = "txtLAEAValue"
         txtLAEAValue.Size = New Size(468, 22)
         txtLAEAValue.TabIndex = 0
-        txtLAEAValue.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.IsZeichenFolge
+        txtLAEAValue.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         ' 
         ' optLAEARasterKein
         ' 

@@ -76,7 +76,7 @@ Partial Class frmLockedItems
     Me.GridGroupingControl.AllowUserResizeRows = False
     Me.GridGroupingControl.AppTitle = ""
     Me.GridGroupingControl.ColumnMinWidth = 100
-    Me.GridGroupingControl.FilterBarModus = NORNERIO.Standard.Controls.DevEx.GridEx.eFilterBarModus.normal
+    Me.GridGroupingControl.FilterBarModus = NORNERIO.Standard.Controls.DevEx.GridEx.eFilterBarModus.Simple
     Me.GridGroupingControl.InternContextmenuOnHeaders_Enabled = False
     Me.GridGroupingControl.IsCanEditCell = False
     Me.GridGroupingControl.IsReadOnly = False
@@ -109,7 +109,7 @@ Partial Class frmLockedItems
     Me.SimpleFilterBar.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
     Me.SimpleFilterBar.AutoStartSearch = True
     Me.SimpleFilterBar.BindingSourceAdditionalFilter = ""
-    Me.SimpleFilterBar.DBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.unknown
+    Me.SimpleFilterBar.DBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt
     Me.SimpleFilterBar.FilterText = ""
     Me.SimpleFilterBar.HeaderDescription = " "
     Me.SimpleFilterBar.HeaderIcon = Nothing
@@ -120,7 +120,7 @@ Partial Class frmLockedItems
     Me.SimpleFilterBar.ShowFieldSelector = True
     Me.SimpleFilterBar.Size = New System.Drawing.Size(703, 110)
     Me.SimpleFilterBar.TabIndex = 2
-    Me.SimpleFilterBar.WildCardModus = NORNERIO.Standard.Controls.DevEx.SimpleFilterBar.eWildCardModus.onlybeginning
+    Me.SimpleFilterBar.WildCardModus = NORNERIO.Standard.Controls.DevEx.SimpleFilterBar.eWildCardModus.Hinten
     '
     'Root
     '

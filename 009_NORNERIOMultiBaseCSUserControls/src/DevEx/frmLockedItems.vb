@@ -92,8 +92,8 @@ Public Class frmLockedItems
 
     ' Fügen Sie Initialisierungen nach dem InitializeComponent()-Aufruf hinzu.
     Application.NetObjects.LockItems.Clear_GUID_Items(clsEnums.eLockEntity.Beobachtungen)
-    Application.NetObjects.LockItems.Clear_GUID_Items(clsEnums.eLockEntity.Orte)
-    Application.NetObjects.LockItems.Clear_GUID_Items(clsEnums.eLockEntity.Personen)
+    Application.NetObjects.LockItems.Clear_GUID_Items(clsEnums.eLockEntity.OrteUndGebiete)
+    Application.NetObjects.LockItems.Clear_GUID_Items(clsEnums.eLockEntity.Beobachter)
     Application.NetObjects.LockItems.Clear_GUID_Items(clsEnums.eLockEntity.Herkunft)
   End Sub
 
@@ -168,8 +168,8 @@ Public Class frmLockedItems
       End If
 
       If _Unlock_Child_Items = eUnlockChildItems.Unlock And ID_Entity = eLockEntity.Beobachtungen Then
-        If _Hashtable_Unlocked_Items.ContainsKey(eLockEntity.Orte) Then
-          GUIDsEntity = _Hashtable_Unlocked_Items.Item(eLockEntity.Orte)
+        If _Hashtable_Unlocked_Items.ContainsKey(eLockEntity.OrteUndGebiete) Then
+          GUIDsEntity = _Hashtable_Unlocked_Items.Item(eLockEntity.OrteUndGebiete)
         Else
           GUIDsEntity = New List(Of String)
         End If
@@ -300,10 +300,10 @@ Public Class frmLockedItems
   Private Sub frmLockedItems_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Shown
     With Me.cboEntity
       .Clear()
-      .AddItem(CInt(clsEnums.eLockEntity.Personen), "Beobachter")
+      .AddItem(CInt(clsEnums.eLockEntity.Beobachter), "Beobachter")
       .AddItem(CInt(clsEnums.eLockEntity.Beobachtungen), "Beobachtungen/Papierkorb")
       .AddItem(CInt(clsEnums.eLockEntity.Herkunft), "Herkunft")
-      .AddItem(CInt(clsEnums.eLockEntity.Orte), "Orte und Gebiete")
+      .AddItem(CInt(clsEnums.eLockEntity.OrteUndGebiete), "Orte und Gebiete")
       .Value = CInt(clsEnums.eLockEntity.Beobachtungen)
     End With
 
@@ -314,8 +314,8 @@ Public Class frmLockedItems
 
   Public Sub Remove_Unlocked_Items()
     Application.NetObjects.LockItems.Items_Remove_GUIDs_UnLocked(eLockEntity.Beobachtungen)
-    Application.NetObjects.LockItems.Items_Remove_GUIDs_UnLocked(eLockEntity.Orte)
-    Application.NetObjects.LockItems.Items_Remove_GUIDs_UnLocked(eLockEntity.Personen)
+    Application.NetObjects.LockItems.Items_Remove_GUIDs_UnLocked(eLockEntity.OrteUndGebiete)
+    Application.NetObjects.LockItems.Items_Remove_GUIDs_UnLocked(eLockEntity.Beobachter)
     Application.NetObjects.LockItems.Items_Remove_GUIDs_UnLocked(eLockEntity.Herkunft)
   End Sub
 
@@ -342,8 +342,8 @@ Public Class frmLockedItems
         .IsReadOnly = True
         .DataSource = Nothing
         .DataSource = _DataTable
-        .BildlaufWaagerecht = GridEx.eBildlauf.AbHalbeSpaltenbreite
-        .BildlaufSenkrecht = GridEx.eBildlauf.Zeilenweise
+        .BildlaufWaagerecht = GridEx.eBildlauf.BeiBedarf
+        .BildlaufSenkrecht = GridEx.eBildlauf.BeiBedarf
         .MultiSelect = True
         .SelectionBackColor = Application.System.SelectionColor
         .SelectionTextColor = Color.Black
@@ -449,19 +449,19 @@ Public Class frmLockedItems
       Next
 
       strTrenner = New StringBuilder
-      For Each Spalte As String In Application.NetObjects.LockItems.StdFields(clsEnums.eLockEntity.Orte)
+      For Each Spalte As String In Application.NetObjects.LockItems.StdFields(clsEnums.eLockEntity.OrteUndGebiete)
         If strTrenner.ToString = "" Then
           strTrenner.Append(Spalte.ToString.Trim)
         Else
           strTrenner.Append("|" & Spalte.ToString.Trim)
         End If
       Next
-      VisibleFields = Application.NetObjects.Registry.Get34uFormSetting(Application.Version.AppTitle, cRegistryName, "Columns_" & CInt(clsEnums.eLockEntity.Orte).ToString, strTrenner.ToString)
+      VisibleFields = Application.NetObjects.Registry.Get34uFormSetting(Application.Version.AppTitle, cRegistryName, "Columns_" & CInt(clsEnums.eLockEntity.OrteUndGebiete).ToString, strTrenner.ToString)
       VisibleFieldsArray = VisibleFields.Split("|"c)
 
-      .AddType("Orte und Gebiete", clsEnums.eLockEntity.Orte)
+      .AddType("Orte und Gebiete", clsEnums.eLockEntity.OrteUndGebiete)
 
-      For Each Spalte As String In Application.NetObjects.LockItems.AllFields(clsEnums.eLockEntity.Orte)
+      For Each Spalte As String In Application.NetObjects.LockItems.AllFields(clsEnums.eLockEntity.OrteUndGebiete)
         If Spalte.Trim = "" Then Continue For
         Checked = False
         For Each tSpalte As String In VisibleFieldsArray
@@ -474,19 +474,19 @@ Public Class frmLockedItems
       Next
 
       strTrenner = New StringBuilder
-      For Each Spalte As String In Application.NetObjects.LockItems.StdFields(clsEnums.eLockEntity.Personen)
+      For Each Spalte As String In Application.NetObjects.LockItems.StdFields(clsEnums.eLockEntity.Beobachter)
         If strTrenner.ToString = "" Then
           strTrenner.Append(Spalte.ToString.Trim)
         Else
           strTrenner.Append("|" & Spalte.ToString.Trim)
         End If
       Next
-      VisibleFields = Application.NetObjects.Registry.Get34uFormSetting(Application.Version.AppTitle, cRegistryName, "Columns_" & CInt(clsEnums.eLockEntity.Personen).ToString, strTrenner.ToString)
+      VisibleFields = Application.NetObjects.Registry.Get34uFormSetting(Application.Version.AppTitle, cRegistryName, "Columns_" & CInt(clsEnums.eLockEntity.Beobachter).ToString, strTrenner.ToString)
       VisibleFieldsArray = VisibleFields.Split("|"c)
 
-      .AddType("Beobachter", clsEnums.eLockEntity.Personen)
+      .AddType("Beobachter", clsEnums.eLockEntity.Beobachter)
 
-      For Each Spalte As String In Application.NetObjects.LockItems.AllFields(clsEnums.eLockEntity.Personen)
+      For Each Spalte As String In Application.NetObjects.LockItems.AllFields(clsEnums.eLockEntity.Beobachter)
         If Spalte.Trim = "" Then Continue For
         Checked = False
         For Each tSpalte As String In VisibleFieldsArray
@@ -715,12 +715,12 @@ Public Class frmLockedItems
 
               ' A place with protected observations is added only if the user accepts unlocking
               ' those observations too.
-              Case eLockEntity.Orte
+              Case eLockEntity.OrteUndGebiete
                 If Check_Disable_Lock_Geometrie(GUID) = True Then
                   GUIDs.Add(GUID)
                 End If
 
-              Case eLockEntity.Personen, eLockEntity.Herkunft
+              Case eLockEntity.Beobachter, eLockEntity.Herkunft
                 GUIDs.Add(GUID)
             End Select
           End If

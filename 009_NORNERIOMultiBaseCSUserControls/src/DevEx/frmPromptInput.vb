@@ -13,16 +13,16 @@ Public Class frmPromptInput
         Get
             Select Case Me.DBMS
                 ' Oracle maps to the OracleXE dialect.
-                Case eDBMS.Oracle
-                    Return SqlDialect.OracleXE
-                Case eDBMS.MsSql
-                    Return SqlDialect.MsSql
-                Case eDBMS.SqLite
-                    Return SqlDialect.SqLite
+                Case eDBMS.eOracle
+                    Return SqlDialect.Oracle
+                Case eDBMS.eSQLServer
+                    Return SqlDialect.SqlServer
+                Case eDBMS.eSQLite
+                    Return SqlDialect.PostgreSql
                 ' Any DBMS without its own case gets the SQLite dialect, the same as SqLite
                 ' itself.
                 Case Else
-                    Return SqlDialect.SqLite
+                    Return SqlDialect.PostgreSql
             End Select
         End Get
     End Property

@@ -146,7 +146,7 @@ Partial Class frmSearchArt
         cboKategorie.TagExt = Nothing
         cboKategorie.TextAlign = HorizontalAlignment.Left
         cboKategorie.TextBorderColor = Nothing
-        cboKategorie.Type = Eingabe.eType.ComboBox
+        cboKategorie.Type = Eingabe.eType.DropDown
         cboKategorie.Value = ""
         cboKategorie.ValueMember = ""
         ' 
@@ -158,7 +158,7 @@ Partial Class frmSearchArt
         lstArten.AllowUserResizeColumns = True
         lstArten.AllowUserResizeRows = False
         lstArten.ColumnMinWidth = 100
-        lstArten.FilterBarModus = GridEx.eFilterBarModus.Kontextmenu_FilterBar
+        lstArten.FilterBarModus = GridEx.eFilterBarModus.DropDown
         lstArten.IsShowFilterBar = False
         lstArten.IsToolTipVisible = True
         lstArten.Location = New Point(2, 48)
@@ -225,7 +225,7 @@ Partial Class frmSearchArt
         cboArtenTyp.TagExt = Nothing
         cboArtenTyp.TextAlign = HorizontalAlignment.Left
         cboArtenTyp.TextBorderColor = Nothing
-        cboArtenTyp.Type = Eingabe.eType.ComboBox
+        cboArtenTyp.Type = Eingabe.eType.DropDown
         cboArtenTyp.Value = ""
         cboArtenTyp.ValueMember = ""
         ' 
@@ -268,7 +268,7 @@ Partial Class frmSearchArt
         cboUmfang.TagExt = Nothing
         cboUmfang.TextAlign = HorizontalAlignment.Left
         cboUmfang.TextBorderColor = Nothing
-        cboUmfang.Type = Eingabe.eType.ComboBox
+        cboUmfang.Type = Eingabe.eType.DropDown
         cboUmfang.Value = ""
         cboUmfang.ValueMember = ""
         ' 

@@ -154,11 +154,11 @@ Public Class frmSearchArtenWerbeo
       .SpalteFuellgewicht("Art_Werbeo") = 90
       .SpalteFuellgewicht("TaxonID") = 10
       .SortierungAufheben()
-      .SortierenNach(ColumnName:="Art_Werbeo", Descending:=False, Refresh:=True)
+      .SortierenNach("Art_Werbeo", False)
       ' Selecting the first row of the sorted view lets OK work right away. With no hits nothing
       ' is selected, and OK stays disabled.
       If .AnzahlZeilen > 0 Then .ZeileAuswaehlen(.ZeilennummerAusGefilterter(0), False)
-      .EndUpdate()
+      .EndUpdate(True)
     End With
     Grid = Nothing
 

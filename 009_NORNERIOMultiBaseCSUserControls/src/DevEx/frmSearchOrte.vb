@@ -1462,7 +1462,7 @@ Public Class frmSearchOrte
                             ' SQL Server and OLE DB wrap both sides in UPPER to match
                             ' case-insensitively. Every other DBMS gets a plain LIKE and keeps its
                             ' own case rules.
-                            Case Enums.eDBMS.MSSQLServer, Enums.eDBMS.OLE_DB
+                            Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eAccess
                                 If Where.ToString.Trim = "" Then
                                     Where.Append("UPPER([" & Column.ColumnName & "]) LIKE UPPER('%" & Filter_Suchtext.Trim.Replace("'", "''") & "%')")
                                 Else
@@ -1499,7 +1499,7 @@ Public Class frmSearchOrte
                     End If
                 Case GetType(String).FullName
                     Select Case _App.Database.DBMS
-                        Case Enums.eDBMS.MSSQLServer, Enums.eDBMS.OLE_DB
+                        Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eAccess
                             Where.Append("UPPER([" & FieldnameGrid & "]) LIKE UPPER('%" & Filter_Suchtext.Trim.Replace("'", "''") & "%')")
                         Case Else
                             Where.Append("[" & FieldnameGrid & "] LIKE '%" & Filter_Suchtext.Trim.Replace("'", "''") & "%'")
@@ -1547,7 +1547,7 @@ Public Class frmSearchOrte
         ' For OLE DB all remaining brackets are removed after the replacements, including those
         ' around unreplaced column names.
         Select Case _App.Database.DBMS
-            Case Enums.eDBMS.OLE_DB
+            Case Enums.eDBMS.eAccess
                 Where.Replace("[", "")
                 Where.Replace("]", "")
         End Select

@@ -202,7 +202,7 @@ Namespace DevEx
       ' Oracle rejects AS before a table alias, so the alias keyword is added for every other DBMS
       ' only.
       Select Case Application.Database.DBMS
-        Case Enums.eDBMS.Oracle
+        Case Enums.eDBMS.eOracle
         Case Else
           Extension = "AS "
       End Select
@@ -552,13 +552,13 @@ Namespace DevEx
     Private Sub FillCombos()
       With cboRegionenTyp
         .Clear()
-        .SetDataSource(Application.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.RegionenTyp, True, 0, clsEnums.eAddInType.None, "", ""), Application.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.RegionenTyp), Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.RegionenTyp))
+        .SetDataSource(Application.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.RegionenTyp, True, 0, clsEnums.eAddInType.Unbekannt, "", ""), Application.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.RegionenTyp), Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.RegionenTyp))
         .Value = CStr(0)
       End With
     End Sub
 
     Private Sub frmSearchRegion_Shown(sender As System.Object, e As EventArgs) Handles Me.Shown
-      If Me.DisplayType = eDisplayType.List Then txtSuchwert.FocusEditor()
+      If Me.DisplayType = eDisplayType.List Then txtSuchwert.Focus()
       _IsFormLoaded = True
     End Sub
 

@@ -175,7 +175,7 @@ Partial Class frmSearchShapeItem
         Me.txtLayerName.TagExt = Nothing
         Me.txtLayerName.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
         Me.txtLayerName.TextBorderColor = Nothing
-        Me.txtLayerName.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+        Me.txtLayerName.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         Me.txtLayerName.Value = ""
         Me.txtLayerName.ValueMember = ""
         '
@@ -231,7 +231,7 @@ Partial Class frmSearchShapeItem
         Me.txtShapeField.TagExt = Nothing
         Me.txtShapeField.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
         Me.txtShapeField.TextBorderColor = Nothing
-        Me.txtShapeField.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+        Me.txtShapeField.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         Me.txtShapeField.Value = ""
         Me.txtShapeField.ValueMember = ""
         '
@@ -274,7 +274,7 @@ Partial Class frmSearchShapeItem
         Me.txtFieldValue.TagExt = Nothing
         Me.txtFieldValue.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
         Me.txtFieldValue.TextBorderColor = Nothing
-        Me.txtFieldValue.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+        Me.txtFieldValue.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         Me.txtFieldValue.Value = ""
         Me.txtFieldValue.ValueMember = ""
         '

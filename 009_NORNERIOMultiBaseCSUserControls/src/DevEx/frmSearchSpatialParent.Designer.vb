@@ -121,7 +121,7 @@ Partial Class frmSearchSpatialParent
         Me.cboOrtstyp.Name = "cboOrtstyp"
         Me.cboOrtstyp.Size = New System.Drawing.Size(345, 22)
         Me.cboOrtstyp.TabIndex = 1
-        Me.cboOrtstyp.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.comboList
+        Me.cboOrtstyp.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
         Me.cboOrtstyp.Value = ""
         '
         'cboKnotenTyp

@@ -96,9 +96,9 @@ Public Class frmSearchSpatialParent
         Me.cboOrtstyp.IsSorted = False
         Me.cboOrtstyp.SetDataSource(
             Application.NetObjects.ComboBoxDatasets.StdDataTable(
-                clsComboBoxDatasets.eComboDatasetTyp.Ortstyp_alle, True, 0, clsEnums.eAddInType.None, Nothing, "Keine Einschränkung bei der Suche des Zielortes"),
-            _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Ortstyp_alle),
-            _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Ortstyp_alle))
+                clsComboBoxDatasets.eComboDatasetTyp.Ortstypen, True, 0, clsEnums.eAddInType.Unbekannt, Nothing, "Keine Einschränkung bei der Suche des Zielortes"),
+            _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Ortstypen),
+            _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Ortstypen))
 
 
         With Me.cboPfad

@@ -77,7 +77,7 @@ Private Sub InitializeComponent()
 		Me.lstBeobachter.AllowUserResizeRows = False
 		Me.lstBeobachter.AppTitle = ""
 		Me.lstBeobachter.ColumnMinWidth = 100
-		Me.lstBeobachter.FilterBarModus = NORNERIO.Standard.Controls.DevEx.GridEx.eFilterBarModus.Alle
+		Me.lstBeobachter.FilterBarModus = NORNERIO.Standard.Controls.DevEx.GridEx.eFilterBarModus.Simple
 		Me.lstBeobachter.InternContextmenuOnHeaders_Enabled = False
 		Me.lstBeobachter.InternContextmenuOnHeaders_ShowColumnSchema = False
 		Me.lstBeobachter.InternContextmenuOnHeaders_ShowColumnSelector = False

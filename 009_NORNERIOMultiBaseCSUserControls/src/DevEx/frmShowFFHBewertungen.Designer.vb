@@ -65,7 +65,7 @@ Partial Class frmShowFFHBewertungen
         Me.cboSelection.Name = "cboSelection"
         Me.cboSelection.Size = New System.Drawing.Size(768, 22)
         Me.cboSelection.TabIndex = 0
-        Me.cboSelection.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Kombinationsfeld
+        Me.cboSelection.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDown
         Me.cboSelection.Value = ""
         '
         'SplitterGrid

@@ -213,7 +213,7 @@ Public Class frmShowFFHBewertungen
             .IsReadOnly = True
             .IsCanEditCell = False
             .IsToolTipVisible = True
-            .BildlaufWaagerecht = GridEx.eBildlauf.Nie
+            .BildlaufWaagerecht = GridEx.eBildlauf.Aus
 
             .ListItemSize = _App.Optionen.ViewSettings.ListItemSize
             .ListItemFont = _App.Optionen.ViewSettings.ListItemFont

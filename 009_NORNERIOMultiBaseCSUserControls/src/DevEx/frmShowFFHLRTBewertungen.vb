@@ -177,7 +177,7 @@ Public Class frmShowFFHLRTBewertungen
       .IsReadOnly = True
       .IsCanEditCell = False
       .IsToolTipVisible = True
-      .BildlaufWaagerecht = GridEx.eBildlauf.Automatisch
+      .BildlaufWaagerecht = GridEx.eBildlauf.BeiBedarf
 
       ' Init reads _App without a check and must not run before the application is set.
       .ListItemSize = _App.Optionen.ViewSettings.ListItemSize
@@ -229,7 +229,7 @@ Public Class frmShowFFHLRTBewertungen
                                                                       "GUID_Ort=" & clsGlobalFunctions.FormatGUID(GUID_Ort, _App.Database.OLEDBConnection, ",", True),
                                                                       _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), ""))
 
-    grpAuswahl.Text = Beschriftung.Wortgetreu(_App.NetObjects.MemoryData.GetValue(MultiBaseCS.BaseClasses.clsMemoryData.eMemoryDataType.eFFHLRT, CStr(_ID_LRT), eSprache.Deutsch) & "; " & strOrt)
+    grpAuswahl.Text = Beschriftung.Wortgetreu(_App.NetObjects.MemoryData.GetValue(MultiBaseCS.BaseClasses.clsMemoryData.eMemoryDataType.eFFHLRT, CStr(_ID_LRT), eSprache.German) & "; " & strOrt)
     
     ' Only years that have at least one visible criterion of these data types are listed.
     ' Monitoring sites and other sites use different sets.

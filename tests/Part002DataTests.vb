@@ -1,0 +1,68 @@
+Imports NORNERIO.MultiBaseCS.BaseClasses
+Imports Npgsql
+
+''' <summary>Part 002: the data classes on a PostgreSQL session (clsApplication).</summary>
+Public Class Part002DataTests
+
+    ''' <summary>A new MultiBaseCS database, its schema created through the session's UpdateDataBase.</summary>
+    Private Shared Function NewSession() As clsApplication
+        Dim Name = "mbcs_data_" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Using c As New NpgsqlConnection(TestDb.ConnectionString)
+            c.Open()
+            Using cmd As New NpgsqlCommand("CREATE DATABASE " & Name, c) : cmd.ExecuteNonQuery() : End Using
+        End Using
+        Dim Cs = New NpgsqlConnectionStringBuilder(TestDb.ConnectionString) With {.Database = Name}.ConnectionString
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand("CREATE TABLE MultiBaseCS (ID INT)", c) : cmd.ExecuteNonQuery() : End Using
+        End Using
+        Dim App As New clsApplication
+        Dim ErrorMsg As String = ""
+        App.Database.ConnectDataBaseConnectionString("Provider=NPGSQL;" & Cs, ErrorMsg, False, True, True)
+        Assert.Equal("", ErrorMsg)
+        Assert.True(App.Database.Version.UpdateDataBase(False, ErrorMsg, False), ErrorMsg)
+        Return App
+    End Function
+
+    ' Job: an observation is stored and read back through clsBeobachtung.
+    <Fact>
+    Public Sub Observation_IsStoredAndReadBack()
+        Dim App = NewSession()
+        Dim B As New clsBeobachtung(App)
+        B.ID_Art = 1001
+        B.Bemerkung = "Laubfrosch am Teich"
+        B.Datum = New DateTime(2024, 5, 1)
+        Assert.True(B.Store(), String.Join("; ", B.LastCanStoreErrors))
+        Assert.NotEqual("", B.GUID_Daten)
+
+        Dim Loaded As New clsBeobachtung(App, B.GUID_Daten)
+        Assert.Equal(1001, Loaded.ID_Art)
+        Assert.Equal("Laubfrosch am Teich", Loaded.Bemerkung)
+        Assert.Equal(New DateTime(2024, 5, 1), Loaded.Datum.Value.Date)
+    End Sub
+
+    ' Job: the observation list filtered by species counts the stored observations of that species.
+    <Fact>
+    Public Sub ObservationList_SpeciesFilter_CountsStoredObservation()
+        Dim App = NewSession()
+        For Each ID_Art In {1001, 1002}
+            Using cmd As New NpgsqlCommand("INSERT INTO tblArten (ID_Art, GUID_Art, SystemCode, Art_Wissenschaftlich, ID_Kategorie) VALUES (@id, @guid, @code, @name, 1)", CType(App.Database.OLEDBConnection, NpgsqlConnection))
+                cmd.Parameters.AddWithValue("id", ID_Art)
+                cmd.Parameters.AddWithValue("guid", Guid.NewGuid)
+                cmd.Parameters.AddWithValue("code", "1.0.0." & ID_Art)
+                cmd.Parameters.AddWithValue("name", "Art " & ID_Art)
+                cmd.ExecuteNonQuery()
+            End Using
+        Next
+        For Each ID_Art In {1001, 1002, 1001}
+            Dim B As New clsBeobachtung(App)
+            B.ID_Art = ID_Art
+            B.Datum = New DateTime(2024, 5, 1)
+            Assert.True(B.Store(), String.Join("; ", B.LastCanStoreErrors))
+        Next
+
+        Dim List As New clsBeobachtungenList(App)
+        Assert.Equal("", List.SetFilter(clsBeobachtungenList.eFilterModus.ID_Art, "1001"))
+        Assert.Equal(2, List.RecordsAll())
+    End Sub
+End Class
