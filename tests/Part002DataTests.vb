@@ -65,4 +65,17 @@ Public Class Part002DataTests
         Assert.Equal("", List.SetFilter(clsBeobachtungenList.eFilterModus.ID_Art, "1001"))
         Assert.Equal(2, List.RecordsAll())
     End Sub
+    ' Job: the data-maintenance pass after a reference update fills the BirdBase species name from the scientific name.
+    <Fact>
+    Public Sub DataMaintenance_AfterReferenzUpdate_FillsBirdBaseName()
+        Dim App = NewSession()
+        Using cmd As New NpgsqlCommand("INSERT INTO tblArten (ID_Art, GUID_Art, SystemCode, Art_Wissenschaftlich, Art_Deutsch, ID_Kategorie) VALUES (2001, @guid, '4.0.0.2001', 'Turdus merula', 'Amsel', 4)", CType(App.Database.OLEDBConnection, NpgsqlConnection))
+            cmd.Parameters.AddWithValue("guid", Guid.NewGuid)
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim DM As New clsDataMaintenance(App)
+        Assert.True(DM.DoWorkAfterReferenzUpdate())
+        Assert.Equal("Turdus merula", App.Database.DLookup("Art_BirdBase", "tblArten", "ID_Art=2001"))
+    End Sub
+
 End Class

@@ -34,4 +34,45 @@ Public Class Part002UiTests
         Assert.False(B.SetNewAnzahl("ca. 1,5"))
     End Sub
 
+    ' Job: the find-point page (ctlFundpunktanzeige) keeps the map legend switch for the next session.
+    <Fact>
+    Public Sub FindPointPage_StoresTheLegendSwitch()
+        Dim Expected As Boolean
+        Using Page As New ctlFundpunktanzeige(New clsApplication)
+            Page.LoadData()
+            Dim Legend = CType(Page.Controls.Find("chkLegende", True).Single(), CheckBox)
+            Legend.Checked = Not Legend.Checked
+            Expected = Legend.Checked
+            Page.Store()
+        End Using
+        Assert.Equal(Expected, New clsMapViewSettings(New clsApplication).IsAutoMapLegend)
+    End Sub
+
+    ' Job: the BirdBase page (ctlBirdBase, with its FilterTextBox of ringers) writes an edited ring prefix to the database.
+    <Fact>
+    Public Sub BirdBasePage_StoresTheRingPrefix()
+        Dim App As New clsApplication
+        Dim ErrorMsg As String = ""
+        Dim Name = "mbcs_ui_" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Using c As New Npgsql.NpgsqlConnection(TestDb.ConnectionString)
+            c.Open()
+            Using cmd As New Npgsql.NpgsqlCommand("CREATE DATABASE " & Name, c) : cmd.ExecuteNonQuery() : End Using
+        End Using
+        Dim Cs = New Npgsql.NpgsqlConnectionStringBuilder(TestDb.ConnectionString) With {.Database = Name}.ConnectionString
+        Using c As New Npgsql.NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New Npgsql.NpgsqlCommand("CREATE TABLE MultiBaseCS (ID INT)", c) : cmd.ExecuteNonQuery() : End Using
+        End Using
+        App.Database.ConnectDataBaseConnectionString("Provider=NPGSQL;" & Cs, ErrorMsg, False, True, True)
+        Assert.True(App.Database.Version.UpdateDataBase(False, ErrorMsg, False), ErrorMsg)
+
+        Using Page As New ctlBirdBase(App)
+            Page.LoadData()
+            CType(Page.Controls.Find("txtPraefixBeringungHome", True).Single(), NORNERIO.Standard.Controls.Eingabe).Value = "RX"
+            Assert.True(Page.HasChanged)
+            Page.Store()
+        End Using
+        Assert.Equal("RX", New clsBirdBaseSettings(App).PraefixBeringungHome)
+    End Sub
+
 End Class

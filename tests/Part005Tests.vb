@@ -55,4 +55,17 @@ Public Class Part005Tests
         Assert.StartsWith("77,", Lines(1))
         Assert.Equal(NORNERIO.MultiBaseCS.Interfaces.clsEnums.eExportState.NoWork, Export.WorkState)
     End Sub
+
+    ' Job: the Werbeo import checks its login data before any request; without an e-mail address it stops with Cancel and logs why.
+    <Fact>
+    Public Sub WerbeoImport_WithoutEMail_CancelsAndLogsError()
+        Dim Cs As String = ""
+        Dim App = NewSession(Cs)
+        Dim Import As New clsImport_REST_Werbeo(App) With {.ShowMessages = False, .ShowProgress = False}
+        Import.Properties.Password = "secret"
+        Dim Errors As New List(Of String)
+        AddHandler Import.LogError, Sub(ErrMsg As String) Errors.Add(ErrMsg)
+        Assert.Equal(NORNERIO.MultiBaseCS.Interfaces.clsEnums.eImportResult.Cancel, Import.StartImport())
+        Assert.Equal({"Es ist keine E-Mail-Adresse festgelegt."}, Errors.ToArray())
+    End Sub
 End Class

@@ -7,12 +7,16 @@ Imports Npgsql
 Public Class Part009Tests
 
     Private Shared Function NewSession() As clsApplication
+        Return NewSession(Nothing)
+    End Function
+
+    Private Shared Function NewSession(ByRef Cs As String) As clsApplication
         Dim Name = "mbcs_p009_" & Guid.NewGuid.ToString("N").Substring(0, 8)
         Using c As New NpgsqlConnection(TestDb.ConnectionString)
             c.Open()
             Using cmd As New NpgsqlCommand("CREATE DATABASE " & Name, c) : cmd.ExecuteNonQuery() : End Using
         End Using
-        Dim Cs = New NpgsqlConnectionStringBuilder(TestDb.ConnectionString) With {.Database = Name}.ConnectionString
+        Cs = New NpgsqlConnectionStringBuilder(TestDb.ConnectionString) With {.Database = Name}.ConnectionString
         Using c As New NpgsqlConnection(Cs)
             c.Open()
             Using cmd As New NpgsqlCommand("CREATE TABLE MultiBaseCS (ID INT)", c) : cmd.ExecuteNonQuery() : End Using
@@ -66,6 +70,57 @@ Public Class Part009Tests
             Assert.NotEmpty(Found)
             CType(Found(0), Button).PerformClick()
             Assert.Equal(CInt(clsEnums.eMenuConstants.cMenu_Stammdaten_Beobachter), CInt(_MenuTag))
+        End Using
+    End Sub
+
+    ' Job: the correction-notes list shows the notes of the project database.
+    <Fact>
+    Public Sub KorrekturInformationenList_LoadsRowsFromDatabase()
+        Dim Cs As String = Nothing
+        Dim App = NewSession(Cs)
+        Dim GuidDaten = Guid.NewGuid
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand("INSERT INTO tblDaten (GUID_Daten) VALUES (@g)", c)
+                cmd.Parameters.AddWithValue("g", GuidDaten) : cmd.ExecuteNonQuery()
+            End Using
+            Using cmd As New NpgsqlCommand("INSERT INTO tblKorrekturInformationen (GUID_KorrekturInformationen, GUID_Daten, ID_KorrekturTyp, Bemerkung) VALUES (@k, @g, 1, 'Art unsicher')", c)
+                cmd.Parameters.AddWithValue("k", Guid.NewGuid) : cmd.Parameters.AddWithValue("g", GuidDaten) : cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        Using F As New Form, L As New KorrekturInformationen_List With {.Dock = DockStyle.Fill}
+            F.Controls.Add(L)
+            L.Application = App
+            L.InitControl()
+            F.Show()
+            L.RefreshData(True)
+            Assert.Equal(1, L.NumRows)
+        End Using
+    End Sub
+
+    ' Job: the places list of a parent place shows its direct children only (ShowAllChilds off).
+    <Fact>
+    Public Sub ListOrte_ShowsDirectChildrenOfParent()
+        Dim Cs As String = Nothing
+        Dim App = NewSession(Cs)
+        Dim Parent = Guid.NewGuid, Other = Guid.NewGuid
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            For Each r In {({Parent, Nothing, "Gebiet"}), ({Guid.NewGuid, Parent, "Teich"}), ({Guid.NewGuid, Parent, "Wiese"}), ({Other, Nothing, "Anderes"}), ({Guid.NewGuid, Other, "Wald"})}
+                Using cmd As New NpgsqlCommand("INSERT INTO tblGeometrie (GUID_Ort, GUID_Parent, Ortsbezeichnung, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp) VALUES (@o, @p, @n, 0, 0, 0, 1)", c)
+                    cmd.Parameters.AddWithValue("o", r(0)) : cmd.Parameters.AddWithValue("p", If(r(1), DBNull.Value)) : cmd.Parameters.AddWithValue("n", r(2))
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+        Using F As New Form, L As New List_Orte With {.Dock = DockStyle.Fill, .ShowAllChilds = False}
+            F.Controls.Add(L)
+            L.Application = App
+            F.Show()
+            L.GUIDParent = Parent.ToString
+            Assert.True(L.ReloadData())
+            Dim Grid = CType(L.Controls.Find("GridGroupingControl", True)(0), NORNERIO.Standard.Controls.GridGroupingEx)
+            Assert.Equal({"Teich", "Wiese"}, Grid.Table.Records.Cast(Of Syncfusion.Grouping.Record).Select(Function(x) CStr(x.Item("Ortsbezeichnung"))).OrderBy(Function(x) x).ToArray)
         End Using
     End Sub
 End Class

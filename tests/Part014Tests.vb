@@ -271,4 +271,22 @@ Public Class Part014UserTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub PdfViewerFormShowsAPdfWrittenBy021AndPagesThroughIt()
+        Dim Dokument As New NORNERIO.Standard.PDF.SyncfusionPDF.PDFDocument()
+        Dim Schrift As New Syncfusion.Pdf.Graphics.PdfStandardFont(Syncfusion.Pdf.Graphics.PdfFontFamily.Helvetica, 10)
+        Dokument.AddText("Seite eins", Schrift, Color.Black)
+        Dokument.NewPage()
+        Dokument.AddText("Seite zwei", Schrift, Color.Black)
+        Using frm As New NORNERIO.Standard.Components.Forms.DevEx.frmShowPDF("MBCS-Test")
+            Assert.Throws(Of Exception)(Sub() frm.LoadDocument(Dokument))
+            frm.Show()
+            frm.LoadDocument(Dokument)
+            Dim Viewer As Object = frm.Controls.Find("PdfViewer", True)(0)
+            Assert.Equal(2, CInt(Viewer.PageCount))
+            Assert.Equal(1, CInt(Viewer.CurrentPageNumber))
+            frm.Close()
+        End Using
+    End Sub
+
 End Class

@@ -213,4 +213,14 @@ Public Class Part015Tests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub MapViewer_AddPoint_ShowsPointLayer()
+        Using v As New MapViewer()
+            Assert.True(v.AddPoint("fundpunkte", 9.5, 51.3, 4326))
+            Assert.Equal(MapViewer.eGeometrieTypes.Points, v.OverlayGeometryType("fundpunkte"))
+            Assert.Equal(MapViewer.eGeometrieTypes.None, v.OverlayGeometryType("fehlt"))
+            Assert.False(v.AddPoint("fundpunkte", 0, 0, 4326))
+        End Using
+    End Sub
+
 End Class

@@ -82,7 +82,7 @@ Public Class frmAssiImportFischartenkataster
 
 		With txtToleranz
 			.Clear()
-			.Type = eType.Ganzzahl
+			.Type = eType.Textbox
 			.AllowedChars = "0123456789"
 			.AddItem("100", "100", "", Nothing)
 			.AddItem("200", "200", "", Nothing)
@@ -93,7 +93,7 @@ Public Class frmAssiImportFischartenkataster
 
 		With txtJahr
 			.Clear()
-			.Type = eType.Combo
+			.Type = eType.DropDown
 			.AddItem("0", "- keine Auswahl -", "", Nothing)
 
 			Dim l_CurrentYear As Integer = Now.Year
@@ -127,7 +127,7 @@ Public Class frmAssiImportFischartenkataster
 
 		Cancel = False
 		FileName = txtUDLFile.Value
-		DialogType = eDialogType.OpenDialog
+		DialogType = eDialogType.OpenFileDialog
 		FilterIndex = 1
 		Title = "UDL-Datei auswählen ..."
 		FileFilter = "UDL-Datei (*.udl)|*.udl"

@@ -257,7 +257,7 @@ Public Class frmAssiOrtstypenOrt
         Dim ds As DataSet
         Dim sbAusgenommeneIDs As New Text.StringBuilder
 
-        Dim Form As New NORNERIO.Standard.Components.Forms.frmListSearch("", "")
+        Dim Form As New NORNERIO.Standard.Components.Forms.DevEx.frmListSearch("", "")
 
         If CanEdit = False Then Return
 

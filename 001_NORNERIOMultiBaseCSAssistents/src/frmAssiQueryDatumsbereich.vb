@@ -38,7 +38,7 @@ Public Class frmAssiQueryDatumsbereich
             ' The column is written as #FIELDDATUM# first and swapped for the chosen column below,
             ' so the three DBMS branches share one template.
             Select Case _App.Database.DBMS
-                Case eDBMS.PostGreSQL
+                Case eDBMS.ePostGreSQL
                     ' The date text and the to_date mask must use the same day.month.year order.
                     If IsDate(txtDatumStart.Value) AndAlso IsDate(txtDatumEnde.Value) Then
                         txtWhere.Append("#FIELDDATUM#::date BETWEEN to_date('" & CDate(txtDatumStart.Value).ToString("dd.MM.yyyy") & "','dd.mm.yyyy') AND to_date('" & CDate(txtDatumEnde.Value).ToString("dd.MM.yyyy") & "','dd.mm.yyyy')")
@@ -72,13 +72,13 @@ Public Class frmAssiQueryDatumsbereich
 
             ' If no case matches, the placeholder stays in the returned text.
             Select Case FilterModus
-                Case eFilterModus.DatumChanged
+                Case eFilterModus.Datum_Aenderung
                     strSql = strSql.Replace("#FIELDDATUM#", "tblDaten.Date_Changed")
-                Case eFilterModus.Datum
+                Case eFilterModus.Datum_Beobachtung
                     strSql = strSql.Replace("#FIELDDATUM#", "tblDaten.Datum")
-                Case eFilterModus.DatumCreate
+                Case eFilterModus.Datum_Erstellung
                     strSql = strSql.Replace("#FIELDDATUM#", "tblDaten.Date_Create")
-                Case eFilterModus.DatumInsert
+                Case eFilterModus.Datum_Insert
                     strSql = strSql.Replace("#FIELDDATUM#", "tblDaten.Date_Insert")
             End Select
 
@@ -109,14 +109,14 @@ Public Class frmAssiQueryDatumsbereich
             ' The designer sets sorting on; it is turned off so the items keep the order added
             ' here.
             .IsSorted = False
-            .AddItem(CInt(eFilterModus.Datum), "Datum", "", Nothing)
-            .AddItem(CInt(eFilterModus.DatumCreate), "Erstellungsdatum", "", Nothing)
-            .AddItem(CInt(eFilterModus.DatumInsert), "Einfügedatum", "", Nothing)
-            .AddItem(CInt(eFilterModus.DatumChanged), "Änderungsdatum", "", Nothing)
+            .AddItem(CInt(eFilterModus.Datum_Beobachtung), "Datum", "", Nothing)
+            .AddItem(CInt(eFilterModus.Datum_Erstellung), "Erstellungsdatum", "", Nothing)
+            .AddItem(CInt(eFilterModus.Datum_Insert), "Einfügedatum", "", Nothing)
+            .AddItem(CInt(eFilterModus.Datum_Aenderung), "Änderungsdatum", "", Nothing)
         End With
 
         'Datei-Informationen aus der Registry holen ..
-        cboFilterField.Value = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "FilterModus", CStr(CInt(eFilterModus.Datum)))
+        cboFilterField.Value = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "FilterModus", CStr(CInt(eFilterModus.Datum_Beobachtung)))
         ' An empty stored value leaves that end of the range open.
         txtDatumStart.Value = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "DatumStart", "")
         txtDatumEnde.Value = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "DatumEnde", "")

@@ -65,7 +65,7 @@ Partial Public Class clsApplication
   Private _ErrorLine As Integer
   Private _SessionValid As Boolean
   Private _SessionRenewInProgress As Boolean
-  Private _BusyContainer As List(Of String)
+  Private _BusyContainer As New List(Of String)
   Private _RefreshItems As List(Of eRefreshItems)
 
   Private _GUIDs_Regionen_Export As List(Of String)

@@ -759,6 +759,8 @@ Partial Public Class clsEnums
         XML_Export_Errors = 8
         Sankey_Bewertungen = 9
         ABC_Auswertung = 10
+        Bewertungsverlauf = 11
+        LRTArtenListe = 12
     End Enum
 
     ''' <summary>
@@ -787,6 +789,7 @@ Partial Public Class clsEnums
     Enum eFFHMode
         FFHMonitoring = 1
         FFHManagement = 2
+        N2000_SPA = 3
     End Enum
     ''' <summary>
     ''' Values count down as the period number goes up, since value = 1656 minus the period. For

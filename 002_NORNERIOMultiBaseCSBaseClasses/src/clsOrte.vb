@@ -551,11 +551,11 @@ Public Class clsOrte
                 ReplaceAsStatements(sSQL, Application.Database.OLEDBConnection)
                 sSQL.Append(GetSQLPart(_WhereClause))
                 If IncludeGliederung = True AndAlso IncludeDisabled = True Then
-                    sSQL.Append("AND (tblGeometrie.ID_Verwendung IS NULL OR tblGeometrie.ID_Verwendung > -1 OR tblGeometrie.ID_Verwendung IN (" & enumVerwendungsTyp.kGruppe & "," & enumVerwendungsTyp.kOrtsstandard & "," & enumVerwendungsTyp.kDisabled & "))")
+                    sSQL.Append("AND (tblGeometrie.ID_Verwendung IS NULL OR tblGeometrie.ID_Verwendung > -1 OR tblGeometrie.ID_Verwendung IN (" & clsEnums.eVerwendung_Orte.Gliederungsebene_Disabled & "," & clsEnums.eVerwendung_Orte.Gliederungsebene & "," & clsEnums.eVerwendung_Orte.Disabled & "))")
                 ElseIf IncludeGliederung = True AndAlso IncludeDisabled = False Then
-                    sSQL.Append("AND (tblGeometrie.ID_Verwendung IS NULL OR tblGeometrie.ID_Verwendung > -1 OR tblGeometrie.ID_Verwendung IN (" & enumVerwendungsTyp.kOrtsstandard & "))")
+                    sSQL.Append("AND (tblGeometrie.ID_Verwendung IS NULL OR tblGeometrie.ID_Verwendung > -1 OR tblGeometrie.ID_Verwendung IN (" & clsEnums.eVerwendung_Orte.Gliederungsebene & "))")
                 ElseIf IncludeGliederung = False AndAlso IncludeDisabled = True Then
-                    sSQL.Append("AND (tblGeometrie.ID_Verwendung IS NULL OR tblGeometrie.ID_Verwendung > -1 OR tblGeometrie.ID_Verwendung IN (" & enumVerwendungsTyp.kGruppe & "," & enumVerwendungsTyp.kDisabled & "))")
+                    sSQL.Append("AND (tblGeometrie.ID_Verwendung IS NULL OR tblGeometrie.ID_Verwendung > -1 OR tblGeometrie.ID_Verwendung IN (" & clsEnums.eVerwendung_Orte.Gliederungsebene_Disabled & "," & clsEnums.eVerwendung_Orte.Disabled & "))")
                 Else
                     sSQL.Append("AND (tblGeometrie.ID_Verwendung IS NULL OR tblGeometrie.ID_Verwendung > -1)")
                 End If
@@ -612,11 +612,11 @@ Public Class clsOrte
                 sSQL.Append(GetSQLPart(_WhereClause))
 
                 If IncludeGliederung = True And IncludeDisabled = True Then
-                    sSQL.Append("AND (tblGeometrie.ID_Verwendung IS NULL OR tblGeometrie.ID_Verwendung > -1 OR tblGeometrie.ID_Verwendung IN (" & enumVerwendungsTyp.kGruppe & "," & enumVerwendungsTyp.kOrtsstandard & "," & enumVerwendungsTyp.kDisabled & "))")
+                    sSQL.Append("AND (tblGeometrie.ID_Verwendung IS NULL OR tblGeometrie.ID_Verwendung > -1 OR tblGeometrie.ID_Verwendung IN (" & clsEnums.eVerwendung_Orte.Gliederungsebene_Disabled & "," & clsEnums.eVerwendung_Orte.Gliederungsebene & "," & clsEnums.eVerwendung_Orte.Disabled & "))")
                 ElseIf IncludeGliederung = True And IncludeDisabled = False Then
-                    sSQL.Append("AND (tblGeometrie.ID_Verwendung IS NULL OR tblGeometrie.ID_Verwendung > -1 OR tblGeometrie.ID_Verwendung IN (" & enumVerwendungsTyp.kOrtsstandard & "))")
+                    sSQL.Append("AND (tblGeometrie.ID_Verwendung IS NULL OR tblGeometrie.ID_Verwendung > -1 OR tblGeometrie.ID_Verwendung IN (" & clsEnums.eVerwendung_Orte.Gliederungsebene & "))")
                 ElseIf IncludeGliederung = False And IncludeDisabled = True Then
-                    sSQL.Append("AND (tblGeometrie.ID_Verwendung IS NULL OR tblGeometrie.ID_Verwendung > -1 OR tblGeometrie.ID_Verwendung IN (" & enumVerwendungsTyp.kGruppe & "," & enumVerwendungsTyp.kDisabled & "))")
+                    sSQL.Append("AND (tblGeometrie.ID_Verwendung IS NULL OR tblGeometrie.ID_Verwendung > -1 OR tblGeometrie.ID_Verwendung IN (" & clsEnums.eVerwendung_Orte.Gliederungsebene_Disabled & "," & clsEnums.eVerwendung_Orte.Disabled & "))")
                 Else
                     sSQL.Append("AND (tblGeometrie.ID_Verwendung IS NULL OR tblGeometrie.ID_Verwendung > -1)")
                 End If
@@ -655,11 +655,11 @@ Public Class clsOrte
                 sSQL.Append(GetSQLPart(_WhereClause))
 
                 If IncludeGliederung = True And IncludeDisabled = True Then
-                    sSQL.Append("AND (tblGeometrie.ID_Verwendung IS NULL OR tblGeometrie.ID_Verwendung > -1 OR tblGeometrie.ID_Verwendung IN (" & enumVerwendungsTyp.kGruppe & "," & enumVerwendungsTyp.kOrtsstandard & "," & enumVerwendungsTyp.kDisabled & "))")
+                    sSQL.Append("AND (tblGeometrie.ID_Verwendung IS NULL OR tblGeometrie.ID_Verwendung > -1 OR tblGeometrie.ID_Verwendung IN (" & clsEnums.eVerwendung_Orte.Gliederungsebene_Disabled & "," & clsEnums.eVerwendung_Orte.Gliederungsebene & "," & clsEnums.eVerwendung_Orte.Disabled & "))")
                 ElseIf IncludeGliederung = True And IncludeDisabled = False Then
-                    sSQL.Append("AND (tblGeometrie.ID_Verwendung IS NULL OR tblGeometrie.ID_Verwendung > -1 OR tblGeometrie.ID_Verwendung IN (" & enumVerwendungsTyp.kOrtsstandard & "))")
+                    sSQL.Append("AND (tblGeometrie.ID_Verwendung IS NULL OR tblGeometrie.ID_Verwendung > -1 OR tblGeometrie.ID_Verwendung IN (" & clsEnums.eVerwendung_Orte.Gliederungsebene & "))")
                 ElseIf IncludeGliederung = False And IncludeDisabled = True Then
-                    sSQL.Append("AND (tblGeometrie.ID_Verwendung IS NULL OR tblGeometrie.ID_Verwendung > -1 OR tblGeometrie.ID_Verwendung IN (" & enumVerwendungsTyp.kGruppe & "," & enumVerwendungsTyp.kDisabled & "))")
+                    sSQL.Append("AND (tblGeometrie.ID_Verwendung IS NULL OR tblGeometrie.ID_Verwendung > -1 OR tblGeometrie.ID_Verwendung IN (" & clsEnums.eVerwendung_Orte.Gliederungsebene_Disabled & "," & clsEnums.eVerwendung_Orte.Disabled & "))")
                 Else
                     sSQL.Append("AND (tblGeometrie.ID_Verwendung IS NULL OR tblGeometrie.ID_Verwendung > -1)")
                 End If

@@ -249,11 +249,11 @@ Public Class clsOrteList
       SQLWhere.Append("tblGeometrie.Flag_Deleted=0")
 
       If IncludeGliederung And IncludeDisabled Then
-        SQLWhere.Append(" AND (tblGeometrie.ID_Verwendung > -1 OR tblGeometrie.ID_Verwendung IN (" & clsEnums.eVerwendungsTYP.FORMNUMMERNKREIS & "," & clsEnums.eVerwendungsTYP.GLIEDERUNG & "," & clsEnums.eVerwendungsTYP.DISABLED & "))")
+        SQLWhere.Append(" AND (tblGeometrie.ID_Verwendung > -1 OR tblGeometrie.ID_Verwendung IN (" & clsEnums.eVerwendung_Orte.Gliederungsebene_Disabled & "," & clsEnums.eVerwendung_Orte.Gliederungsebene & "," & clsEnums.eVerwendung_Orte.Disabled & "))")
       ElseIf IncludeGliederung And Not IncludeDisabled Then
-        SQLWhere.Append(" AND (tblGeometrie.ID_Verwendung > -1 OR tblGeometrie.ID_Verwendung IN (" & clsEnums.eVerwendungsTYP.GLIEDERUNG & "))")
+        SQLWhere.Append(" AND (tblGeometrie.ID_Verwendung > -1 OR tblGeometrie.ID_Verwendung IN (" & clsEnums.eVerwendung_Orte.Gliederungsebene & "))")
       ElseIf Not IncludeGliederung And IncludeDisabled Then
-        SQLWhere.Append(" AND (tblGeometrie.ID_Verwendung > -1 OR tblGeometrie.ID_Verwendung IN (" & clsEnums.eVerwendungsTYP.FORMNUMMERNKREIS & "," & clsEnums.eVerwendungsTYP.DISABLED & "))")
+        SQLWhere.Append(" AND (tblGeometrie.ID_Verwendung > -1 OR tblGeometrie.ID_Verwendung IN (" & clsEnums.eVerwendung_Orte.Gliederungsebene_Disabled & "," & clsEnums.eVerwendung_Orte.Disabled & "))")
       Else
         SQLWhere.Append(" AND tblGeometrie.ID_Verwendung > -1")
       End If
@@ -490,7 +490,7 @@ Public Class clsOrteList
     _ColumnCaption.Clear()
     _SQLFieldNames.Clear()
 
-    Dim Geometrie As New clsTable(clsTables.eTables.GEOMETRIE)
+    Dim Geometrie As New clsTable(clsTables.eTables.tblGeometrie)
     Dim FieldName As String
 
     '*** Felder aus Tabelle "tblGeometrie"
@@ -676,9 +676,9 @@ Public Class clsOrteList
 
       AddField("Änderungsschutz", "tblUserRefList_LockStatus.ItemValue", "Änderungsschutz")
       AddField("Anzahl: Dokumentationen", "(SELECT COUNT(*) FROM tblGeometrieTimeLine WHERE tblGeometrieTimeLine.GUID_Ort=tblGeometrie.GUID_Ort)")
-      AddField("Anzahl: Gefährdungen", "(SELECT COUNT(*) FROM tblGeometrieJournal WHERE tblGeometrieJournal.GUID_Ort=tblGeometrie.GUID_Ort AND ID_JournalTyp=" & clsEnums.eJournalTyp.Gefaehrdung & ")")
-      AddField("Anzahl: Konflikte", "(SELECT COUNT(*) FROM tblGeometrieJournal WHERE tblGeometrieJournal.GUID_Ort=tblGeometrie.GUID_Ort AND ID_JournalTyp=" & clsEnums.eJournalTyp.Konflikt & ")")
-      AddField("Anzahl: Maßnahmen", "(SELECT COUNT(*) FROM tblGeometrieJournal WHERE tblGeometrieJournal.GUID_Ort=tblGeometrie.GUID_Ort AND ID_JournalTyp=" & clsEnums.eJournalTyp.Massnahme & ")")
+      AddField("Anzahl: Gefährdungen", "(SELECT COUNT(*) FROM tblGeometrieJournal WHERE tblGeometrieJournal.GUID_Ort=tblGeometrie.GUID_Ort AND ID_JournalTyp=" & clsEnums.eOrtJournalType.Gefaehrung & ")")
+      AddField("Anzahl: Konflikte", "(SELECT COUNT(*) FROM tblGeometrieJournal WHERE tblGeometrieJournal.GUID_Ort=tblGeometrie.GUID_Ort AND ID_JournalTyp=" & clsEnums.eOrtJournalType.Konflikt & ")")
+      AddField("Anzahl: Maßnahmen", "(SELECT COUNT(*) FROM tblGeometrieJournal WHERE tblGeometrieJournal.GUID_Ort=tblGeometrie.GUID_Ort AND ID_JournalTyp=" & clsEnums.eOrtJournalType.Massnahme & ")")
 
       AddField("OffiziellerOrt", "tblUserRefList_Offiziell.ItemValue", "Offizieller Ort")
 

@@ -489,7 +489,7 @@ Public Class clsReferenzDataBase
                                         If Not (strTest.Trim = "") Then
                                             Application.NetObjects.Access.DeleteIndex(_Cnn, oDeletedObject.TableName, strTest, 0, _Trans)
                                         Else
-                                            strTest = clsFunctions.GetIndexName(oDeletedObject.TableName, oDeletedObject.Name).Trim.ToUpper
+                                            strTest = NORNERIO.MultiBaseCS.Tables.clsFunctions.GetIndexName(oDeletedObject.TableName, oDeletedObject.Name).Trim.ToUpper
                                             If Application.NetObjects.Access.ExistIndexByName(_Cnn, oDeletedObject.TableName, strTest, 0, _Trans) Then
                                                 Application.NetObjects.Access.DeleteIndex(_Cnn, oDeletedObject.TableName, strTest, 0, _Trans)
                                             End If
@@ -499,7 +499,7 @@ Public Class clsReferenzDataBase
                                     ' generated name.
                                     Case eDBMS.ePostGreSQL
 
-                                        strTest = clsFunctions.GetIndexName(oDeletedObject.TableName, oDeletedObject.Name).Trim.ToUpper
+                                        strTest = NORNERIO.MultiBaseCS.Tables.clsFunctions.GetIndexName(oDeletedObject.TableName, oDeletedObject.Name).Trim.ToUpper
                                         If Application.NetObjects.Access.ExistIndexByName(_Cnn, oDeletedObject.TableName, strTest, 0, _Trans) Then
                                             Application.NetObjects.Access.DeleteIndex(_Cnn, oDeletedObject.TableName, strTest, 0, _Trans)
                                         End If
@@ -661,15 +661,15 @@ Public Class clsReferenzDataBase
     ''' Creation is delegated to clsFunctions on the current connection.
     ''' </summary>
     Private Function CreateTable(ByVal oTable As clsTable) As Boolean
-        Return clsFunctions.CreateTable(oTable, Connection)
+        Return NORNERIO.MultiBaseCS.Tables.clsFunctions.CreateTable(oTable, Connection)
     End Function
 
     Private Function CreateField(ByVal oTable As clsTable, ByVal oField As clsField) As Boolean
-        Return clsFunctions.CreateField(oTable, oField, Connection)
+        Return NORNERIO.MultiBaseCS.Tables.clsFunctions.CreateField(oTable, oField, Connection)
     End Function
 
     Private Function CreateIndex(ByVal oTable As clsTable, ByVal oField As clsField) As Boolean
-        Return clsFunctions.CreateIndex(oTable, oField, Connection)
+        Return NORNERIO.MultiBaseCS.Tables.clsFunctions.CreateIndex(oTable, oField, Connection)
     End Function
 
 #End Region

@@ -151,7 +151,7 @@ Partial Class ctlActions
         Me.txtPfad.ButtonTabStop = False
         Me.txtPfad.ButtonToolTip = ""
         Me.txtPfad.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtPfad.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.[false]
+        Me.txtPfad.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtPfad.ContextMenuInt = Nothing
         Me.txtPfad.DisplayMember = ""
         Me.txtPfad.DisplayText = ""
@@ -425,7 +425,7 @@ Partial Class ctlActions
         Me.cboDefaultFlagService.ButtonTabStop = False
         Me.cboDefaultFlagService.ButtonToolTip = ""
         Me.cboDefaultFlagService.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboDefaultFlagService.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.[false]
+        Me.cboDefaultFlagService.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboDefaultFlagService.ContextMenuInt = Nothing
         Me.cboDefaultFlagService.DisplayMember = ""
         Me.cboDefaultFlagService.DisplayText = ""
@@ -490,7 +490,7 @@ Partial Class ctlActions
         Me.txtDefaultQuelle.ButtonTabStop = False
         Me.txtDefaultQuelle.ButtonToolTip = ""
         Me.txtDefaultQuelle.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtDefaultQuelle.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.[false]
+        Me.txtDefaultQuelle.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtDefaultQuelle.ContextMenuInt = Nothing
         Me.txtDefaultQuelle.DisplayMember = ""
         Me.txtDefaultQuelle.DisplayText = ""
@@ -578,7 +578,7 @@ Partial Class ctlActions
         Me.txtMaxPictureWidth.ButtonTabStop = False
         Me.txtMaxPictureWidth.ButtonToolTip = ""
         Me.txtMaxPictureWidth.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtMaxPictureWidth.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.[false]
+        Me.txtMaxPictureWidth.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtMaxPictureWidth.ContextMenuInt = Nothing
         Me.txtMaxPictureWidth.DisplayMember = ""
         Me.txtMaxPictureWidth.DisplayText = ""
@@ -642,7 +642,7 @@ Partial Class ctlActions
         Me.txtMaxPictureHeight.ButtonTabStop = False
         Me.txtMaxPictureHeight.ButtonToolTip = ""
         Me.txtMaxPictureHeight.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtMaxPictureHeight.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.[false]
+        Me.txtMaxPictureHeight.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtMaxPictureHeight.ContextMenuInt = Nothing
         Me.txtMaxPictureHeight.DisplayMember = ""
         Me.txtMaxPictureHeight.DisplayText = ""
@@ -706,7 +706,7 @@ Partial Class ctlActions
         Me.cboPictureFormat.ButtonTabStop = False
         Me.cboPictureFormat.ButtonToolTip = ""
         Me.cboPictureFormat.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboPictureFormat.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.[false]
+        Me.cboPictureFormat.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboPictureFormat.ContextMenuInt = Nothing
         Me.cboPictureFormat.DisplayMember = ""
         Me.cboPictureFormat.DisplayText = ""
@@ -809,7 +809,7 @@ Partial Class ctlActions
         Me.txtShapeFile.ButtonTabStop = False
         Me.txtShapeFile.ButtonToolTip = ""
         Me.txtShapeFile.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtShapeFile.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.[false]
+        Me.txtShapeFile.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtShapeFile.ContextMenuInt = Nothing
         Me.txtShapeFile.DisplayMember = ""
         Me.txtShapeFile.DisplayText = ""
@@ -889,7 +889,7 @@ Partial Class ctlActions
         Me.cboShapeField.ButtonTabStop = False
         Me.cboShapeField.ButtonToolTip = ""
         Me.cboShapeField.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboShapeField.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.[false]
+        Me.cboShapeField.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboShapeField.ContextMenuInt = Nothing
         Me.cboShapeField.DisplayMember = ""
         Me.cboShapeField.DisplayText = ""
@@ -961,7 +961,7 @@ Partial Class ctlActions
         Me.cboShapeInfoStandardField.ButtonTabStop = False
         Me.cboShapeInfoStandardField.ButtonToolTip = ""
         Me.cboShapeInfoStandardField.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboShapeInfoStandardField.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.[false]
+        Me.cboShapeInfoStandardField.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboShapeInfoStandardField.ContextMenuInt = Nothing
         Me.cboShapeInfoStandardField.DisplayMember = ""
         Me.cboShapeInfoStandardField.DisplayText = ""

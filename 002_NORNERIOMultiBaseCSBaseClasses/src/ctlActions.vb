@@ -422,7 +422,7 @@ Public Class ctlActions
         If _App Is Nothing Then Exit Sub
 
         ' Reloads every selection list, not just those on this panel.
-        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Alle)
+        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.auto)
     End Sub
 
     Private Sub txtShapeField_ButtonClick(Sender As Object) Handles txtShapeFile.ButtonClick

@@ -136,10 +136,10 @@ Partial Public Class ctlFundpunktanzeige
         With cboColorTKGitter
             .Clear()
             .IsSorted = False
-            .AddItem(eFundpunkte.Grau, "Grau", "")
-            .AddItem(eFundpunkte.Schwarz, "Schwarz", "")
-            .AddItem(eFundpunkte.Hellblau, "Hellblau", "")
-            .Value = eFundpunkte.Grau
+            .AddItem(eFundpunkte.C_Dark_Grey, "Grau", "")
+            .AddItem(eFundpunkte.J_Black, "Schwarz", "")
+            .AddItem(eFundpunkte.B_Light_Blue, "Hellblau", "")
+            .Value = eFundpunkte.C_Dark_Grey
         End With
         With cboLineSize
             .Clear()
@@ -154,8 +154,8 @@ Partial Public Class ctlFundpunktanzeige
         With cboColorDiagramm
             .Clear()
             .IsSorted = False
-            .AddItem(eFundpunkte.Schwarz, "Schwarz", "")
-            .AddItem(eFundpunkte.Blau, "Blau", "")
+            .AddItem(eFundpunkte.J_Black, "Schwarz", "")
+            .AddItem(eFundpunkte.A_Dark_Blue, "Blau", "")
             .Value = 1
         End With
         FillComboPointSize(cboSize0)
@@ -199,18 +199,18 @@ Partial Public Class ctlFundpunktanzeige
         With ctl
             .Clear()
             .IsSorted = False
-            .AddItem(eFundpunkteSize.Größe08, "8", "")
-            .AddItem(eFundpunkteSize.Größe10, "10", "")
-            .AddItem(eFundpunkteSize.Größe12, "12", "")
-            .AddItem(eFundpunkteSize.Größe14, "14", "")
-            .AddItem(eFundpunkteSize.Größe16, "16", "")
-            .AddItem(eFundpunkteSize.Größe18, "18", "")
-            .AddItem(eFundpunkteSize.Größe20, "20", "")
-            .AddItem(eFundpunkteSize.Größe24, "24", "")
-            .AddItem(eFundpunkteSize.Größe28, "28", "")
-            .AddItem(eFundpunkteSize.Größe32, "32", "")
-            .AddItem(eFundpunkteSize.Größe36, "36", "")
-            .Value = eFundpunkteSize.Größe08
+            .AddItem(eFundpunkteSize.Size_8, "8", "")
+            .AddItem(eFundpunkteSize.Size_10, "10", "")
+            .AddItem(eFundpunkteSize.Size_12, "12", "")
+            .AddItem(eFundpunkteSize.Size_14, "14", "")
+            .AddItem(eFundpunkteSize.Size_16, "16", "")
+            .AddItem(eFundpunkteSize.Size_18, "18", "")
+            .AddItem(eFundpunkteSize.Size_20, "20", "")
+            .AddItem(eFundpunkteSize.Size_24, "24", "")
+            .AddItem(eFundpunkteSize.Size_28, "28", "")
+            .AddItem(eFundpunkteSize.Size_32, "32", "")
+            .AddItem(eFundpunkteSize.Size_36, "36", "")
+            .Value = eFundpunkteSize.Size_8
         End With
     End Sub
 
@@ -221,18 +221,18 @@ Partial Public Class ctlFundpunktanzeige
         With ctl
             .Clear()
             .IsSorted = False
-            .AddItem(eFundpunkte.Hellblau, "Hellblau", "")
-            .AddItem(eFundpunkte.Blau, "Blau", "")
-            .AddItem(eFundpunkte.Hellrot, "Hellrot", "")
-            .AddItem(eFundpunkte.Rot, "Rot", "")
-            .AddItem(eFundpunkte.Violett, "Violett", "")
-            .AddItem(eFundpunkte.Orange, "Orange", "")
-            .AddItem(eFundpunkte.Grün, "Grün", "")
-            .AddItem(eFundpunkte.Sachsen_Grün, "Sachsen-Grün", "")
-            .AddItem(eFundpunkte.Hellgrau, "Hellgrau", "")
-            .AddItem(eFundpunkte.Grau, "Grau", "")
-            .AddItem(eFundpunkte.Schwarz, "Schwarz", "")
-            .Value = eFundpunkte.Blau
+            .AddItem(eFundpunkte.B_Light_Blue, "Hellblau", "")
+            .AddItem(eFundpunkte.A_Dark_Blue, "Blau", "")
+            .AddItem(eFundpunkte.H_Light_Red, "Hellrot", "")
+            .AddItem(eFundpunkte.G_Dark_Red, "Rot", "")
+            .AddItem(eFundpunkte.K_Dark_Violett, "Violett", "")
+            .AddItem(eFundpunkte.F_Dark_Orange, "Orange", "")
+            .AddItem(eFundpunkte.E_Dark_Green, "Grün", "")
+            .AddItem(eFundpunkte.I_Sachsen_Green, "Sachsen-Grün", "")
+            .AddItem(eFundpunkte.D_Light_Grey, "Hellgrau", "")
+            .AddItem(eFundpunkte.C_Dark_Grey, "Grau", "")
+            .AddItem(eFundpunkte.J_Black, "Schwarz", "")
+            .Value = eFundpunkte.A_Dark_Blue
         End With
     End Sub
 
@@ -240,13 +240,13 @@ Partial Public Class ctlFundpunktanzeige
         With ctl
             .Clear()
             .IsSorted = False
-            .AddItem(eFundpunkte.Kreis, "Kreis", "")
-            .AddItem(eFundpunkte.Kreis_Viertel, "Viertelkreis", "")
-            .AddItem(eFundpunkte.Kreis_Hälfte, "Halbkreis", "")
-            .AddItem(eFundpunkte.Kreis_DreiViertel, "Dreiviertelkreis", "")
-            .AddItem(eFundpunkte.Punkt_Mitte, "Vollkreis", "")
-            .AddItem(eFundpunkte.Fadenkreuz, "Plus", "")
-            .Value = eFundpunkte.Kreis
+            .AddItem(clsEnums.eDiagramSymbol.Kreis, "Kreis", "")
+            .AddItem(clsEnums.eDiagramSymbol.Viertelkreis, "Viertelkreis", "")
+            .AddItem(clsEnums.eDiagramSymbol.Halbkreis, "Halbkreis", "")
+            .AddItem(clsEnums.eDiagramSymbol.Dreiviertelkreis, "Dreiviertelkreis", "")
+            .AddItem(clsEnums.eDiagramSymbol.Vollkreis, "Vollkreis", "")
+            .AddItem(clsEnums.eDiagramSymbol.Plus, "Plus", "")
+            .Value = clsEnums.eDiagramSymbol.Kreis
         End With
     End Sub
 

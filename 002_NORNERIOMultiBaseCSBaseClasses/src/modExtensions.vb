@@ -27,8 +27,8 @@ Public Module modExtensions
     End Function
 
     <Extension()>
-    Public Function FormatValue(Value As String, Optional UseAsText As Boolean = True, Optional SetNullValue As Boolean = True, Optional ValueToSetAsNull As String = "") As String
-        Return G.FormatValue(Value, UseAsText, SetNullValue, ValueToSetAsNull)
+    Public Function FormatValue(Value As String, Optional UseAsText As Boolean = True, Optional SetNullValue As Boolean = True, Optional ValueToSetAsNull As String = "", Optional DBMS As NORNERIO.Standard.BaseClasses.Enums.eDBMS = Nothing, Optional IsUnicodeField As Boolean = False, Optional IsAllowSelect As Boolean = False) As String
+        Return G.FormatValue(Value, UseAsText, SetNullValue, ValueToSetAsNull, DBMS, IsUnicodeField, IsAllowSelect)
     End Function
 
     <Extension()>

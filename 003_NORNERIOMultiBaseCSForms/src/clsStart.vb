@@ -109,7 +109,7 @@ Public Class clsStart
         End Try
 
         If App.UseLogin Then
-            Using frm As New frmLogin
+            Using frm As New DevEx.frmLogin
                 frm.Application = App
                 If frm.ShowDialog(Owner) <> DialogResult.OK Then Return False
             End Using

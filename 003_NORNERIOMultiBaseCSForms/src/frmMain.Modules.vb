@@ -1,10 +1,15 @@
 Imports NORNERIO.MultiBaseCS.UserControls
+Imports NORNERIO.MultiBaseCS.BaseClasses.clsEnums
 
 ''' <summary>The module navigator (ShortcutBar) and the module pages it selects.</summary>
 Partial Public Class frmMain
 
     Private WithEvents _ShortcutBar As ShortcutBar
     Private ReadOnly _Pages As New Dictionary(Of ShortcutBar.eModule, Control)
+
+    ''' <summary>Module selection commands of the modules whose page is in the build (the navigator hides some, e.g. Explorer).</summary>
+    Private ReadOnly _ModuleMenu As New Dictionary(Of eMenuConstants, ShortcutBar.eModule) From {
+        {eMenuConstants.cMenu_Modulauswahl_Explorer, ShortcutBar.eModule.Explorer}}
 
     Public ReadOnly Property Navigator As ShortcutBar
         Get
@@ -20,6 +25,21 @@ Partial Public Class frmMain
         ' Docked after the menu and status bar, before the page area that fills the rest.
         Controls.SetChildIndex(_ShortcutBar, 1)
         _ShortcutBar.Init()
+
+        Dim ModuleMenu As New ToolStripMenuItem("Modulauswahl")
+        For Each Item In _ModuleMenu
+            Dim MenuItem As New ToolStripMenuItem(_ShortcutBar.Get_ModulName(Item.Value)) With {.Tag = Item.Key, .Name = Item.Key.ToString}
+            AddHandler MenuItem.Click, Sub(sender, e) Menu_Clicked(CType(CType(sender, ToolStripItem).Tag, eMenuConstants))
+            ModuleMenu.DropDownItems.Add(MenuItem)
+        Next
+        _Menu.Items.Add(ModuleMenu)
+    End Sub
+
+    Private Sub ModuleMenu_Clicked(MenuItem As eMenuConstants)
+        If Not _ModuleMenu.ContainsKey(MenuItem) Then Exit Sub
+        ' Selecting from code raises no SelectedChanged, so the page is shown here.
+        _ShortcutBar.SelectedPage = _ModuleMenu(MenuItem)
+        ShowModule(_ModuleMenu(MenuItem))
     End Sub
 
     ''' <summary>Shows the page of a module, created on its first call and kept for the next.</summary>

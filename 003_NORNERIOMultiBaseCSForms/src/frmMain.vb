@@ -68,6 +68,10 @@ Partial Public Class frmMain
     Partial Private Sub InitModules()
     End Sub
 
+    ''' <summary>The module selection commands (cMenu_Modulauswahl_*), in frmMain.Modules.vb.</summary>
+    Partial Private Sub ModuleMenu_Clicked(MenuItem As eMenuConstants)
+    End Sub
+
     Private Sub AddMenu(MenuItem As eMenuConstants, Caption As String)
         Dim Item As New ToolStripMenuItem(Caption) With {.Tag = MenuItem, .Name = MenuItem.ToString}
         AddHandler Item.Click, Sub(sender, e) Menu_Clicked(CType(CType(sender, ToolStripItem).Tag, eMenuConstants))
@@ -80,27 +84,27 @@ Partial Public Class frmMain
                 If clsStart.ConnectDataBase(_App, Me) Then RefreshStatusBar()
 
             Case eMenuConstants.cMenu_AppMenu_Benutzer_wechseln
-                Using frm As New frmLogin
+                Using frm As New DevEx.frmLogin
                     frm.Application = _App
                     frm.ShowDialog(Me)
                 End Using
                 RefreshStatusBar()
 
             Case eMenuConstants.cMenu_AppMenu_Kennwort_aendern
-                Using frm As New frmEditLogin
+                Using frm As New DevEx.frmEditLogin
                     frm.Application = _App
                     frm.ShowDialog(Me)
                 End Using
 
             Case eMenuConstants.cMenu_AppMenu_CreateDataBase, eMenuConstants.cMenu_AppMenu_CreateDataBase_LocalDB
-                Using frm As New frmCreateDataBase(_App)
+                Using frm As New DevEx.frmCreateDataBase(_App)
                     frm.DataBaseType = If(MenuItem = eMenuConstants.cMenu_AppMenu_CreateDataBase, eCreateDataBaseType.SQLServer, eCreateDataBaseType.SQLExpressLocalDB)
                     If frm.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
                 End Using
                 If clsStart.ConnectDataBase(_App, Me) Then RefreshStatusBar()
 
             Case eMenuConstants.cMenu_Extras_EditIniFile
-                Using frm As New frmEditIniFile(_App)
+                Using frm As New DevEx.frmEditIniFile(_App)
                     frm.ShowDialog(Me)
                 End Using
 
@@ -109,6 +113,9 @@ Partial Public Class frmMain
 
             Case eMenuConstants.cMenu_AppMenu_Beenden
                 Close()
+
+            Case Else
+                ModuleMenu_Clicked(MenuItem)
         End Select
     End Sub
 

@@ -84,7 +84,7 @@ Partial Class Briefe_List
         Me.SimpleFilterBar.AutoStartSearch = True
         Me.SimpleFilterBar.BackColor = System.Drawing.SystemColors.Control
         Me.SimpleFilterBar.BackgroundColor = System.Drawing.SystemColors.Control
-        Me.SimpleFilterBar.DBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.Microsoft_AccessODBC
+        Me.SimpleFilterBar.DBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess
         Me.SimpleFilterBar.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.SimpleFilterBar.ExcludeColumns = CType(resources.GetObject("SimpleFilterBar.ExcludeColumns"), System.Collections.Generic.List(Of String))
         Me.SimpleFilterBar.FieldCaptions = CType(resources.GetObject("SimpleFilterBar.FieldCaptions"), System.Collections.Generic.Dictionary(Of String, String))

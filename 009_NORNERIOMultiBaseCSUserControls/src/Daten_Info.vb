@@ -313,12 +313,12 @@ Public Class Daten_Info
             PropertyGridEx.Items.Add("Bemerkung", _Beobachtung.Bemerkung, True, "F: Bemerkung", "", True)
         End If
 
-        If _Beobachtung.ID_AddIn = eAddIn.BatBase Then
+        If _Beobachtung.ID_AddIn = eAddInType.BatBase Then
             PropertyGridEx.Items.Add("Ringnummer", _Beobachtung.Ringnummer, True, "G: BatBase", "", True)
             PropertyGridEx.Items.Add("Art der Beobachtung", _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.FundTyp, CStr(_Beobachtung.ID_FundTyp), eSprache.German), True, "G: BatBase", "", True)
         End If
 
-        If _Beobachtung.ID_AddIn = eAddIn.BirdBase Then
+        If _Beobachtung.ID_AddIn = eAddInType.Birdbase Then
             PropertyGridEx.Items.Add("Ringnummer", _Beobachtung.RingnummerText, True, "G: BirdBase", "", True)
             PropertyGridEx.Items.Add("Art der Beobachtung", _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.FundTyp, CStr(_Beobachtung.ID_FundTyp), eSprache.German), True, "G: BirdBase", "", True)
 
@@ -374,7 +374,7 @@ Public Class Daten_Info
             If TypeOf (Items.Item(i).Item) Is GMapMarker Then
                 oItem = DirectCast(Items.Item(i).Item, GMapMarker)
                 If NORNERIO.Standard.Components.clsGlobalFunctions.IsGUID(oItem.Tag.ToString) = True Then
-                    Application.User.UserSettings.BookmarkAdd(oItem.Tag.ToString, eBookmarkEntity.Beobachtung)
+                    Application.User.UserSettings.BookmarkAdd(oItem.Tag.ToString, eBookmarkEntity.Beobachtungen)
                 End If
             End If
         Next i

@@ -39,7 +39,7 @@ Public Class FFH_List_Orte
     <Browsable(False), EditorBrowsable(EditorBrowsableState.Never)>
     Public Property Application() As BaseClasses.clsApplication
 
-    Public Property Mode() As eFFHMode = eFFHMode.FFH
+    Public Property Mode() As eFFHMode = eFFHMode.FFHMonitoring
 
     Public Property FFH_IDArt() As Integer = 0
     Public Property FFH_IsShowUGs() As Boolean = True
@@ -139,7 +139,7 @@ Public Class FFH_List_Orte
             'Plangebiete
             If Me.FFH_IsShowTF = True Then
                 Select Case Mode
-                    Case eFFHMode.FFH
+                    Case eFFHMode.FFHMonitoring
                         If Me.FFH_IDArt > 0 Then
                             lSQL.Append("(ID_Art_FFH_BfN=" & Me.FFH_IDArt & " AND GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp=" & 13 & ")) ")
                         Else

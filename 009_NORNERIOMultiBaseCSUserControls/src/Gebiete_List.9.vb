@@ -240,7 +240,7 @@ Partial Public Class Gebiete_List
                                     Case -3
                                         Select Case GridRecord("Geometrietyp")
                                             Case "unbekannt"
-                                                If clsGlobalFunctions.NZ(GridRecord("Flag_Group"), 0) Then
+                                                If BaseClasses.clsGlobalFunctions.NZ(GridRecord("Flag_Group"), 0) Then
                                                     i = 9
                                                 Else
                                                     i = 13
@@ -255,7 +255,7 @@ Partial Public Class Gebiete_List
                                     Case Else
                                         Select Case GridRecord("Geometrietyp")
                                             Case "unbekannt"
-                                                If clsGlobalFunctions.NZ(GridRecord("Flag_Group"), 0) Then
+                                                If BaseClasses.clsGlobalFunctions.NZ(GridRecord("Flag_Group"), 0) Then
                                                     i = 0
                                                 Else
                                                     i = 4

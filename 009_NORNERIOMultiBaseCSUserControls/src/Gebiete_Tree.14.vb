@@ -238,7 +238,7 @@ Partial Public Class Gebiete_Tree
                     'Nichts tun
                 Case Else
 
-                    EditOrte.Add(clsGlobalFunctions.FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(i).Record.GetData.Item("GUID_Ort").ToString()))
+                    EditOrte.Add(BaseClasses.clsGlobalFunctions.FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(i).Record.GetData.Item("GUID_Ort").ToString()))
 
             End Select
 
@@ -281,8 +281,8 @@ Partial Public Class Gebiete_Tree
                     'Nichts tun
                 Case Else
 
-                    If CanDelete(clsGlobalFunctions.FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(i).Record.GetData.Item("GUID_Ort").ToString), False) Then
-                        DeleteOrte.Add(clsGlobalFunctions.FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(i).Record.GetData.Item("GUID_Ort").ToString))
+                    If CanDelete(BaseClasses.clsGlobalFunctions.FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(i).Record.GetData.Item("GUID_Ort").ToString), False) Then
+                        DeleteOrte.Add(BaseClasses.clsGlobalFunctions.FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(i).Record.GetData.Item("GUID_Ort").ToString))
                     End If
 
             End Select

@@ -412,7 +412,7 @@ Public Class KorrekturElemente_List
 
                         ' Missing R_Edit_Data rights are overridden by EditKorrekturItems. The
                         ' entry counts in NoRights only when the user lacks both.
-                        If Not _App.User.HasRights(BaseClasses.clsEnums.eUserRights.R_Edit_Data, NORNERIO.Standard.Components.clsGlobalFunctions.NZ(tmp_DataRow("GUID_User_Daten"), "").ToString, "", NORNERIO.Standard.Components.clsGlobalFunctions.NZ(tmp_DataRow("GUID_Herkunft"), "").ToString) Then
+                        If Not _App.User.HasRights(BaseClasses.clsEnums.eUserRights.eEdit, NORNERIO.Standard.Components.clsGlobalFunctions.NZ(tmp_DataRow("GUID_User_Daten"), "").ToString, "", NORNERIO.Standard.Components.clsGlobalFunctions.NZ(tmp_DataRow("GUID_Herkunft"), "").ToString) Then
                             If Not _App.User.EditKorrekturItems Then
                                 NoRights = NoRights + 1
                                 Continue For
@@ -436,7 +436,7 @@ Public Class KorrekturElemente_List
                             Continue For
                         End If
 
-                        If Not _App.User.HasRights(BaseClasses.clsEnums.eUserRights.R_Edit_Locations, NORNERIO.Standard.Components.clsGlobalFunctions.NZ(tmp_DataRow("GUID_User_Orte"), "").ToString, "", "") Then
+                        If Not _App.User.HasRights(BaseClasses.clsEnums.eUserRights.eEditOrt, NORNERIO.Standard.Components.clsGlobalFunctions.NZ(tmp_DataRow("GUID_User_Orte"), "").ToString, "", "") Then
                             If Not _App.User.EditKorrekturItems Then
                                 NoRights = NoRights + 1
                                 Continue For

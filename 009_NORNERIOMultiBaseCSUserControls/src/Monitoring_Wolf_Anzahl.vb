@@ -208,23 +208,23 @@ Public Class Monitoring_Wolf_Anzahl
             ' ignored. A NULL Wert_Long shows as an empty field.
             Select Case BaseClasses.clsGlobalFunctions.NZ(Row("ID_Parameter"), 0)
                 Case 222 ' Anzahl_Adult
-                    txtAdult.Value = clsGlobalFunctions.NZ(Row("Wert_Long"), "")
+                    txtAdult.Value = BaseClasses.clsGlobalFunctions.NZ(Row("Wert_Long"), "")
                 Case 224 ' Anzahl_Juvenil
-                    txtJuvenil.Value = clsGlobalFunctions.NZ(Row("Wert_Long"), "")
+                    txtJuvenil.Value = BaseClasses.clsGlobalFunctions.NZ(Row("Wert_Long"), "")
                 Case 223 ' Anzahl_SubAdult
-                    txtSubAdult.Value = clsGlobalFunctions.NZ(Row("Wert_Long"), "")
+                    txtSubAdult.Value = BaseClasses.clsGlobalFunctions.NZ(Row("Wert_Long"), "")
                 Case 226 ' Anzahl_AlterUnbekannt
-                    txtAlterUnbekannt.Value = clsGlobalFunctions.NZ(Row("Wert_Long"), "")
+                    txtAlterUnbekannt.Value = BaseClasses.clsGlobalFunctions.NZ(Row("Wert_Long"), "")
                 Case 218 ' Anzahl_AdultMaennlich
-                    txtAdultMaennlich.Value = clsGlobalFunctions.NZ(Row("Wert_Long"), "")
+                    txtAdultMaennlich.Value = BaseClasses.clsGlobalFunctions.NZ(Row("Wert_Long"), "")
                 Case 219 ' Anzahl_AdultWeiblich
-                    txtAdultWeiblich.Value = clsGlobalFunctions.NZ(Row("Wert_Long"), "")
+                    txtAdultWeiblich.Value = BaseClasses.clsGlobalFunctions.NZ(Row("Wert_Long"), "")
                 Case 220 ' Anzahl_SubAdultMaennlich
-                    txtSubAdultMaennlich.Value = clsGlobalFunctions.NZ(Row("Wert_Long"), "")
+                    txtSubAdultMaennlich.Value = BaseClasses.clsGlobalFunctions.NZ(Row("Wert_Long"), "")
                 Case 221 ' Anzahl_SubAdultWeiblich
-                    txtSubAdultWeiblich.Value = clsGlobalFunctions.NZ(Row("Wert_Long"), "")
+                    txtSubAdultWeiblich.Value = BaseClasses.clsGlobalFunctions.NZ(Row("Wert_Long"), "")
                 Case 217 ' Anzahl_GeschlechtUnbekannt
-                    txtGeschlechtUnbekannt.Value = clsGlobalFunctions.NZ(Row("Wert_Long"), "")
+                    txtGeschlechtUnbekannt.Value = BaseClasses.clsGlobalFunctions.NZ(Row("Wert_Long"), "")
             End Select
         Next
 

@@ -200,21 +200,21 @@ Partial Public Class Regionen_Tree
 
         Select Case SearchItem(BaseClasses.clsGlobalFunctions.FormatGUID_Std(GUID_Region))
             Case eSearchStatus.TreeView
-                TreeView_UpdateNodeChilds(trvGebiete.Nodes.Find(clsGlobalFunctions.FormatGUID_Std(GUID_Region), True)(0))
-                TreeView_UpdateListItem(clsGlobalFunctions.FormatGUID_Std(GUID_Region), Nothing)
+                TreeView_UpdateNodeChilds(trvGebiete.Nodes.Find(BaseClasses.clsGlobalFunctions.FormatGUID_Std(GUID_Region), True)(0))
+                TreeView_UpdateListItem(BaseClasses.clsGlobalFunctions.FormatGUID_Std(GUID_Region), Nothing)
 
                 ' The grid is reloaded only when the changed group is the one whose entries are
                 ' shown.
                 If (GUID_Equal(_ListView_LoadedGUID, GUID_Region)) Then UpdateList()
             Case eSearchStatus.ListView
-                ListView_UpdateListItem(clsGlobalFunctions.FormatGUID_Std(GUID_Region), Nothing)
+                ListView_UpdateListItem(BaseClasses.clsGlobalFunctions.FormatGUID_Std(GUID_Region), Nothing)
             Case eSearchStatus.TreeViewANDListView
-                TreeView_UpdateNodeChilds(trvGebiete.Nodes.Find(clsGlobalFunctions.FormatGUID_Std(GUID_Region), True)(0))
-                TreeView_UpdateListItem(clsGlobalFunctions.FormatGUID_Std(GUID_Region), Nothing)
+                TreeView_UpdateNodeChilds(trvGebiete.Nodes.Find(BaseClasses.clsGlobalFunctions.FormatGUID_Std(GUID_Region), True)(0))
+                TreeView_UpdateListItem(BaseClasses.clsGlobalFunctions.FormatGUID_Std(GUID_Region), Nothing)
                 If (GUID_Equal(_ListView_LoadedGUID, GUID_Region)) Then UpdateList()
                 ' The tree node and the grid row are refreshed separately, as the same GUID can be
                 ' in both.
-                ListView_UpdateListItem(clsGlobalFunctions.FormatGUID_Std(GUID_Region), Nothing)
+                ListView_UpdateListItem(BaseClasses.clsGlobalFunctions.FormatGUID_Std(GUID_Region), Nothing)
         End Select
     End Sub
 
@@ -229,7 +229,7 @@ Partial Public Class Regionen_Tree
             Case eSearchStatus.TreeView
                 ' Only the first node whose key matches is removed, and its child nodes go with
                 ' it.
-                trvGebiete.Nodes.Remove(trvGebiete.Nodes.Find(clsGlobalFunctions.FormatGUID_Std(GUID_Region), True)(0))
+                trvGebiete.Nodes.Remove(trvGebiete.Nodes.Find(BaseClasses.clsGlobalFunctions.FormatGUID_Std(GUID_Region), True)(0))
             Case eSearchStatus.ListView
                 Dim Rec = GetRecordByGUID(GUID_Region)
                 If (Rec Is Nothing = False) Then
@@ -245,7 +245,7 @@ Partial Public Class Regionen_Tree
             Case eSearchStatus.TreeViewANDListView
                 ' The node and the grid row are removed separately, because one GUID can be a
                 ' group in the tree and a row in the grid at the same time.
-                trvGebiete.Nodes.Remove(trvGebiete.Nodes.Find(clsGlobalFunctions.FormatGUID_Std(GUID_Region), True)(0))
+                trvGebiete.Nodes.Remove(trvGebiete.Nodes.Find(BaseClasses.clsGlobalFunctions.FormatGUID_Std(GUID_Region), True)(0))
                 Dim Rec = GetRecordByGUID(GUID_Region)
                 If (Rec Is Nothing = False) Then
                     Dim Rec_Remove(0) As Record
@@ -297,7 +297,7 @@ Partial Public Class Regionen_Tree
         If (GUID_Region.Trim = "") Then Exit Sub
         Select Case SearchItem(BaseClasses.clsGlobalFunctions.FormatGUID_Std(GUID_Region))
             Case eSearchStatus.TreeView, eSearchStatus.TreeViewANDListView
-                If (trvGebiete.Nodes.Find(clsGlobalFunctions.FormatGUID_Std(GUID_Region), True)(0).IsExpanded = False) Then trvGebiete.Nodes.Find(clsGlobalFunctions.FormatGUID_Std(GUID_Region), True)(0).Expand()
+                If (trvGebiete.Nodes.Find(BaseClasses.clsGlobalFunctions.FormatGUID_Std(GUID_Region), True)(0).IsExpanded = False) Then trvGebiete.Nodes.Find(BaseClasses.clsGlobalFunctions.FormatGUID_Std(GUID_Region), True)(0).Expand()
         End Select
     End Sub
     ''' <summary>
@@ -308,7 +308,7 @@ Partial Public Class Regionen_Tree
         If (GUID_Region.Trim = "") Then Exit Sub
         Select Case SearchItem(BaseClasses.clsGlobalFunctions.FormatGUID_Std(GUID_Region))
             Case eSearchStatus.TreeView, eSearchStatus.TreeViewANDListView
-                Dim Parent = trvGebiete.Nodes.Find(clsGlobalFunctions.FormatGUID_Std(GUID_Region), True)(0).Parent
+                Dim Parent = trvGebiete.Nodes.Find(BaseClasses.clsGlobalFunctions.FormatGUID_Std(GUID_Region), True)(0).Parent
                 While (Parent Is Nothing = False)
                     If (Parent.IsExpanded = False) Then Parent.Expand()
                     Parent = Parent.Parent

@@ -128,9 +128,9 @@ Public Class SearchPlaces
         ' sits outside the subquery so that sorting happens before the cut; moving it inside would
         ' cut an unsorted set.
         Select Case _App.Database.DBMS
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eDBMS_Oracle
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
                 _DataSet_Ortssuche = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT * FROM (SELECT ID_Ortssuche AS ID_Ortssuche, Land AS Land, Bundesland AS Bundesland, Name AS Name, Province AS Province, xWGS84 AS xWGS84, yWGS84 AS yWGS84 FROM tblOrtssuche WHERE Flag_Visible=1 AND Flag_Deleted=0" & SQLFilter & " ORDER BY Name) A WHERE ROWNUM < 101", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, False, 0)
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eDBMS_PostgreSQL
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                 _DataSet_Ortssuche = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT ID_Ortssuche AS ID_Ortssuche, Land AS Land, Bundesland AS Bundesland, Name AS Name, Province AS Province, xWGS84 AS xWGS84, yWGS84 AS yWGS84 FROM tblOrtssuche WHERE Flag_Visible=1 AND Flag_Deleted=0" & SQLFilter & " ORDER BY Name LIMIT 100", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, False, 0)
             Case Else
                 _DataSet_Ortssuche = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT TOP 100 ID_Ortssuche AS ID_Ortssuche, Land AS Land, Bundesland AS Bundesland, Name AS Name, Province AS Province, xWGS84 AS xWGS84, yWGS84 AS yWGS84 FROM tblOrtssuche WHERE Flag_Visible=1 AND Flag_Deleted=0" & SQLFilter & " ORDER BY Name", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, False, 0)
@@ -149,7 +149,7 @@ Public Class SearchPlaces
         ' Deutschland where state search is hidden. This reset is not written to the registry.
         Select Case _SearchType
             Case eSearchType.Bundesland
-                If _App.System.Bundesland = NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.eBW_NI_Kreis_Beltenix Then
+                If _App.System.Bundesland = NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Other_Region Then
                     SetNewSearchType(eSearchType.Deutschland)
                 End If
             Case eSearchType.Weltweit
@@ -157,7 +157,7 @@ Public Class SearchPlaces
         End Select
 
         Select Case _App.System.Bundesland
-            Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.eBW_NI_Kreis_Beltenix
+            Case NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Other_Region
                 Me.cmdSearchBL.Visible = False
             Case Else
                 Me.cmdSearchBL.Visible = True
@@ -384,7 +384,7 @@ Public Class SearchPlaces
                     stlOrte.Text = "Suche Orte..."
                     StatusStrip.Refresh()
 
-                    Dim GeoData As List(Of NORNERIO.MultiBaseCS.BaseClasses.clsMultiBaseCSAPI.udtGeoItemData) = _App.NetObjects.MultiBaseCSAPI.GeocodingPlaces_GetCoordsFromName(Value, 30)
+                    Dim GeoData As List(Of clsMultiBaseCSAPI.udtGeoItemData) = _App.NetObjects.MultiBaseCSAPI.GeocodingPlaces_GetCoordsFromName(Value, 30)
 
                     ' A Nothing result and an empty list are both reported as no hits. The cursor
                     ' is reset before leaving early.
@@ -405,7 +405,7 @@ Public Class SearchPlaces
                     End If
 
                     Dim NewRow As DataRow
-                    For Each GeoDataItem As NORNERIO.MultiBaseCS.BaseClasses.clsMultiBaseCSAPI.udtGeoItemData In GeoData
+                    For Each GeoDataItem As clsMultiBaseCSAPI.udtGeoItemData In GeoData
                         NewRow = _DataTable_Orte_Weltweit.NewRow
                         With NewRow
                             .Item("Name") = GeoDataItem.name

@@ -86,7 +86,7 @@ Public Class Zusatzmodule_Daten_Grossvoegel
             txtMTB.Value = ""
         End If
         txtRegion.Value = _Ort.Region
-        txtBetreuer.Value = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Personen, _Ort.GUID_Betreuer, clsEnums.eSprache.German)
+        txtBetreuer.Value = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Beobachter, _Ort.GUID_Betreuer, clsEnums.eSprache.German)
         txtBemerkung.Value = _Ort.Bemerkung
 
         Me.ResumeLayout()

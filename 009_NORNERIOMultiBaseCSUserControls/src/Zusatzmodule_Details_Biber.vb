@@ -134,7 +134,7 @@ Public Class Zusatzmodule_Details_Biber
             Select Case BaseClasses.clsGlobalFunctions.NZ(row("ID_Datentyp"), 0)
                 ' A stored "1" shows as Ja and "2" as Nein. Any other value shows blank.
                 Case 2
-                    Select Case clsGlobalFunctions.NZ(row("Wert_Details"), "")
+                    Select Case BaseClasses.clsGlobalFunctions.NZ(row("Wert_Details"), "")
                         Case "1"
                             strWert = "Ja"
                         Case "2"
@@ -142,10 +142,10 @@ Public Class Zusatzmodule_Details_Biber
                     End Select
 
                 Case Else 'Werte, welche in tblView.Dropdown selektiert werden sollen
-                    strWert = CStr(clsGlobalFunctions.NZ(row("Wert_Referenz"), ""))
+                    strWert = CStr(BaseClasses.clsGlobalFunctions.NZ(row("Wert_Referenz"), ""))
                     ' The reference text wins. The raw detail value is used only when that text is
                     ' blank or whitespace.
-                    If strWert.Trim = "" Then strWert = CStr(clsGlobalFunctions.NZ(row("Wert_Details"), ""))
+                    If strWert.Trim = "" Then strWert = CStr(BaseClasses.clsGlobalFunctions.NZ(row("Wert_Details"), ""))
             End Select
 
             intID = PropertyGridEx.Items.Add(BaseClasses.clsGlobalFunctions.NZ(row("Kriterium"), "").ToString.Trim, strWert.Trim(), True,

@@ -31,7 +31,7 @@ Public Class frmEditKorrekturElement
                     ' A completed entry with an owner can be edited only by that owner. Entries
                     ' without an owner (ID_Owner 0) skip this check.
                     If _KorrekturElement.ID_Owner > 0 Then
-                        If _KorrekturElement.ID_Status = BaseClasses.clsEnums.eKorrekturElementStatus.FertiggestellterKorrekturElement Then
+                        If _KorrekturElement.ID_Status = BaseClasses.clsEnums.eKorrekturElementStatus.Abgeschlossen Then
                             If _App.UserRights.ID_Owner <> _KorrekturElement.ID_Owner Then Return False
                         End If
                     End If
@@ -359,7 +359,7 @@ Public Class frmEditKorrekturElement
         ' The status defaults to "0" and must hold a number here, because CInt is applied without
         ' a check.
         Select Case CInt(txtStatus.Value.Trim)
-            Case BaseClasses.clsEnums.eKorrekturElementStatus.FertiggestellterKorrekturElement
+            Case BaseClasses.clsEnums.eKorrekturElementStatus.Abgeschlossen
                 ' Only the owner may set the completed status. Entries without an owner (ID_Owner
                 ' 0) may be completed by anyone who can edit.
                 If _KorrekturElement.ID_Owner > 0 Then

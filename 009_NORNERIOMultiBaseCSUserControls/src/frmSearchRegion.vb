@@ -326,7 +326,7 @@ Public Class frmSearchRegion
             If Me.Application.Database.OLEDBConnection Is Nothing Then Exit Sub
 
             ' The connection is opened on demand, because clsRegion reads through it.
-            If Me.Application.Database.OLEDBConnection.State <> Data.ConnectionState.Open Then Me.Application.Database.OLEDBConnection.Open()
+            If Me.Application.Database.OLEDBConnection.State <> System.Data.ConnectionState.Open Then Me.Application.Database.OLEDBConnection.Open()
 
             Me.UseWaitCursor = True
             Me.Cursor = Cursors.WaitCursor

@@ -6,7 +6,7 @@ Imports ComponentFactory.Krypton.Toolkit
 ''' Labelled text box whose drop-down grid filters a DataTable as the user types. It keeps a key
 ''' Value apart from the shown Text.
 ''' </summary>
-Public Class FilterTextBoxStyle
+Partial Public Class FilterTextBoxStyle
 #Region " Fields and Properties "
     Private _Type As eType = eType.DropDown
     Private _BindingSource As BindingSource = Nothing
@@ -892,6 +892,7 @@ Public Class FilterTextBoxStyle
             ' columns exist for SetDataGridStyle. It is removed again at the end.
             Me.Controls.Add(_DataGridView)
             _DataGridView.DataSource = _BindingSource
+            _BindingSource.Filter = WithDataFilter(Nothing)
 
 
             _Popup = New ToolStripDropDown
@@ -1191,20 +1192,20 @@ Public Class FilterTextBoxStyle
             If _IsReadOnly Then Exit Sub
             _Popup.AutoClose = False
             If ShowAllItems Then
-                _BindingSource.Filter = Nothing
+                _BindingSource.Filter = WithDataFilter(Nothing)
             End If
 
             Select Case _BindingSource.Count
                 Case 0
                     If _IsShowAllIfNone Then
-                        _BindingSource.Filter = Nothing
+                        _BindingSource.Filter = WithDataFilter(Nothing)
                     End If
                 Case 1
                     ' If the only remaining row equals the typed text, the full list is shown
                     ' instead, with that row selected further down.
                     If _IsShowAllIfOnlyOne Then
                         If _DataGridView.Rows(0).Cells(_DisplayMember).Value.ToString.Trim = txtEingabe.Text.Trim Then
-                            _BindingSource.Filter = Nothing
+                            _BindingSource.Filter = WithDataFilter(Nothing)
                         End If
                     End If
             End Select
@@ -1221,7 +1222,7 @@ Public Class FilterTextBoxStyle
             _Popup.Show(Me, txtEingabe.Left, txtEingabe.Bottom + 1)
             ' Sorting after Show orders the rows by display text. The loop then selects and
             ' scrolls to the row matching the current text, compared case-insensitively.
-            _DataGridView.Sort(_DataGridView.Columns(_DisplayMember), ListSortDirection.Ascending)
+            If _IsSorted Then SortList()
             For iRow = 0 To _DataGridView.Rows.Count - 1
                 If _DataGridView.Rows(iRow).Cells(_DisplayMember).Value.ToString.Trim.ToLower = Text.Trim.ToLower Then
                     _DataGridView.FirstDisplayedScrollingRowIndex = iRow
@@ -1391,9 +1392,9 @@ Public Class FilterTextBoxStyle
             FilterString = GetFilterText(txtEingabe.Text.Trim)
             If FilterString = "" Then
                 If _BindingSource.Filter Is Nothing Then Exit Sub
-                _BindingSource.Filter = Nothing
+                _BindingSource.Filter = WithDataFilter(Nothing)
             Else
-                _BindingSource.Filter = FilterString
+                _BindingSource.Filter = WithDataFilter(FilterString)
             End If
             Select Case _BindingSource.Count
                 ' With no rows left, only DropDownList with OpenPopupIfNoneLeft opens the list.
@@ -1401,7 +1402,7 @@ Public Class FilterTextBoxStyle
                 Case 0
                     If _IsShowAllIfNone And _Type = eType.DropDownList Then
                         OpenPopup(False)
-                    Else
+                    ElseIf _IsClosePopupIfNone Then
                         ClosePopup()
                     End If
                 Case 1
@@ -1521,6 +1522,7 @@ Public Class FilterTextBoxStyle
             If btable Is Nothing Then Return ""
             If btable.Rows.Count = 0 Then Return ""
             For iCol = 0 To btable.Columns.Count - 1
+                If Not IsSearchColumn(btable.Columns(iCol).ColumnName) Then Continue For
                 If IsColNumeric(btable.Columns(iCol)) Then
                     If IsNumeric(FilterText) Then
                         If FilterString.ToString = "" Then FilterString.Append("[" & btable.Columns(iCol).ColumnName & "] = " & FilterText) Else FilterString.Append(" OR [" & btable.Columns(iCol).ColumnName & "] = " & FilterText)
@@ -1552,7 +1554,7 @@ Public Class FilterTextBoxStyle
                             If FilterString.ToString = "" Then FilterString.Append("[" & btable.Columns(iCol).ColumnName & "] = '" & FilterText.Replace("'", "''") & "'") Else FilterString.Append(" OR [" & btable.Columns(iCol).ColumnName & "] = '" & FilterText.Replace("'", "''") & "'")
                         End If
                     Else
-                        If FilterString.ToString = "" Then FilterString.Append("[" & btable.Columns(iCol).ColumnName & "] LIKE '%" & FilterText.Replace("'", "''") & "%'") Else FilterString.Append(" OR [" & btable.Columns(iCol).ColumnName & "] LIKE '%" & FilterText.Replace("'", "''") & "%'")
+                        If FilterString.ToString = "" Then FilterString.Append("[" & btable.Columns(iCol).ColumnName & "] LIKE '" & If(_SearchInText, "%", "") & FilterText.Replace("'", "''") & "%'") Else FilterString.Append(" OR [" & btable.Columns(iCol).ColumnName & "] LIKE '" & If(_SearchInText, "%", "") & FilterText.Replace("'", "''") & "%'")
                     End If
                 End If
             Next
@@ -1671,5 +1673,7 @@ Public Class FilterTextBoxStyle
     Public Enum eType As Integer
         DropDown = 1
         DropDownList = 2
+        Entry = 3
+        Normal = 4
     End Enum
 End Class

@@ -87,6 +87,7 @@ Public Enum eMultiBaseCSIcons As Integer
     mFundpunkteIcon09 = 18  ' Teufel
     mFundpunkteIcon10 = 19  ' BatBase_Braun
     mFundpunkteIcon11 = 20  ' BatBase
+    frueherer_termin = 1001  ' not in imlMultiBaseCSIcons (72 pictures): GetImage gives no picture
 End Enum
 
 ''' <summary>

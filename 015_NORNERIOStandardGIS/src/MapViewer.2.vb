@@ -668,7 +668,7 @@ Partial Public Class MapViewer
     Public ReadOnly Property RasterFeaturesName As String
         Get
             Select Case _RasterType
-                Case clsFunctions.eRasterType.Meshcode
+                Case clsFunctions.eRasterType.Germany_ETRS_LAEA_10
                     Return "ETRS-LAEA Raster (Deutschland, 10 km)"
                 ' Every raster type other than Meshcode is named as TK 25.
                 Case Else

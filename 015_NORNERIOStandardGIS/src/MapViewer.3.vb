@@ -409,7 +409,7 @@ Partial Public Class MapViewer
 
     End Function
 
-    Public Sub Dispose()
+    Public Overloads Sub Dispose()
         For Each Key As String In _Overlays.Keys
             Overlay(Key).Dispose()
         Next
@@ -570,7 +570,7 @@ Partial Public Class MapViewer
         RefreshButtons()
     End Sub
     Private Sub InsertOverlayMaps()
-        Dim MenueMap As BarSubItem = _Bars.GetSubItem(BarSubItems.OverlayMaps)
+        Dim MenueMap As BarSubItem = _Bars.GetSubItem(eMapMenu.Overlays)
         Dim BundeslandMenu As BarSubItem
         Dim KategorieMenu As BarSubItem = Nothing
         Dim oWMSService As clsWMSService
@@ -585,7 +585,7 @@ Partial Public Class MapViewer
         _OverlayMaps.Clear()
 
         For Each eBundesland As eBundeslaender In WMSServices.GetWMSBundeslandSorted
-            BundeslandMenu = _Bars.AddMenuSub(MenueMap, clsGlobalFunctions.GetBundeslandName(eBundesland), Nothing, "", False)
+            BundeslandMenu = _Bars.AddMenuSub(MenueMap, NORNERIO.Standard.Components.clsGlobalFunctions.GetBundeslandName(eBundesland), Nothing, "", False)
             ' Reset per state so categories never cross into another state's menu.
             KategorieMenu = Nothing
 
@@ -618,12 +618,12 @@ Partial Public Class MapViewer
         Next
 
         ' The overlay menu is hidden when no service was added.
-        _Bars.IsVisible(BarSubItems.OverlayMaps) = InsertNews
+        _Bars.IsVisible(eMapMenu.Overlays) = InsertNews
 
     End Sub
     Private Sub InsertMaps()
         Dim oUnterMenu As BarSubItem
-        Dim MenueMap As BarSubItem = _Bars.GetSubItem(BarSubItems.BackgroundMaps)
+        Dim MenueMap As BarSubItem = _Bars.GetSubItem(eMapMenu.MapType)
 
         If MenueMap Is Nothing Then Exit Sub
         _Bars.ClearSubItems(MenueMap)
@@ -640,7 +640,7 @@ Partial Public Class MapViewer
 
     End Sub
     Private Sub cboMapType_Popup()
-        Dim HintergrundMenu As BarSubItem = _Bars.GetSubItem(BarSubItems.BackgroundMaps)
+        Dim HintergrundMenu As BarSubItem = _Bars.GetSubItem(eMapMenu.MapType)
 
         If HintergrundMenu Is Nothing Then Return
 

@@ -77,7 +77,7 @@ Partial Public Class MapViewer
     End If
 
     If TypeOf oMapProvider Is OertlicherKachelProvider Then
-      MapControl.Verwalter.Zugriff = Zugriffsart.LaufendNeu
+      MapControl.Verwalter.Zugriff = Zugriffsart.NurServerNutzen
     Else
       KachelzugriffFestlegen()
     End If
@@ -109,7 +109,7 @@ Partial Public Class MapViewer
     Return ""
   End Function
 
-  Private WithEvents _TimerDienstwahl As System.Windows.Forms.Timer
+  Private WithEvents _TimerDienstwahl As New System.Windows.Forms.Timer
 
   Private ReadOnly Property Bundeslandkunde() As clsBundesland
     Get
@@ -245,7 +245,7 @@ Partial Public Class MapViewer
       If oCenter.Lat <> 0 OrElse oCenter.Lng <> 0 Then
         Dim p As New NetTopologySuite.Geometries.Coordinate(oCenter.Lng, oCenter.Lat)
         Dim eBL As eBundeslaender = Bundeslandkunde.BundeslandFromPoint(p, New clsCoordinateSystems().GetProj4String(cEPSGWGS))
-        If eBL <> 0 AndAlso eBL <> eBundeslaender.Ungueltig Then
+        If eBL <> 0 AndAlso eBL <> eBundeslaender.None Then
           Return eBL
         End If
       End If
@@ -327,7 +327,7 @@ Partial Public Class MapViewer
     Dim sTitle As String = "Herkunft des Kartenbildes"
     Dim sMeldung As String = clsWebTileDienste.Kartenherkunft(Me.MapControl.Dienst, Me.MapControl.Zoom, Me.MapControl.SichtbareKacheln, GetTileUrl(Me.MapControl.Position))
 
-    Using oDlg As New NORNERIO.Standard.Components.Forms.DevEx.frmInputExt
+    Using oDlg As New NORNERIO.Standard.Components.Forms.frmInputExt
       With oDlg
         .Text = sTitle
         .Caption = sTitle

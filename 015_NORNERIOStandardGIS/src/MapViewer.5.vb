@@ -160,7 +160,7 @@ Partial Public Class MapViewer
         End Select
 
         If vOk Then
-            Dim vCoordSys As NORNERIO.Standard.GIS.Core.clsCoordinateSystem = Anzeigesystem
+            Dim vCoordSys As clsCoordinateSystem = Anzeigesystem
             ' Systems with decimals are rounded to 4 places, all others to whole units. Metric
             ' systems are labelled RW/HW, the rest Lng/Lat.
             Dim vNK As Integer = If(vCoordSys IsNot Nothing AndAlso vCoordSys.HasDecimals, 4, 0)
@@ -208,11 +208,11 @@ Partial Public Class MapViewer
             End If
         End If
 
-        Dim vOverlay As clsMapOverlay = CreateOverlay(LayerKey, Geometrieart.Punktdaten)
+        Dim vOverlay As clsMapOverlay = CreateOverlay(LayerKey, Geometrieart.Punkt)
         If vOverlay Is Nothing Then Return False
         ' CreateOverlay can return an existing layer of another geometry type; points are only
         ' added to point layers.
-        If vOverlay.FeatureType <> Geometrieart.Punktdaten Then Return False
+        If vOverlay.FeatureType <> Geometrieart.Punkt Then Return False
 
         vOverlay.AddPoint(x, y, Tag, ToolTipText)
 
@@ -360,17 +360,17 @@ Partial Public Class MapViewer
 
         Dim vGeometrieart As Geometrieart
         If TypeOf (Geometry) Is Polygon Then
-            vGeometrieart = Geometrieart.Polygondaten
+            vGeometrieart = Geometrieart.Flaeche
         ElseIf TypeOf (Geometry) Is MultiPolygon Then
-            vGeometrieart = Geometrieart.Polygondaten
+            vGeometrieart = Geometrieart.Flaeche
         ElseIf TypeOf (Geometry) Is LineString Then
-            vGeometrieart = Geometrieart.Liniendaten
+            vGeometrieart = Geometrieart.Linie
         ElseIf TypeOf (Geometry) Is MultiLineString Then
-            vGeometrieart = Geometrieart.Liniendaten
+            vGeometrieart = Geometrieart.Linie
         ElseIf TypeOf (Geometry) Is Point Then
-            vGeometrieart = Geometrieart.Punktdaten
+            vGeometrieart = Geometrieart.Punkt
         ElseIf TypeOf (Geometry) Is MultiPoint Then
-            vGeometrieart = Geometrieart.Punktdaten
+            vGeometrieart = Geometrieart.Punkt
         End If
 
         Dim vOverlay As clsMapOverlay = CreateOverlay(LayerKey, vGeometrieart)

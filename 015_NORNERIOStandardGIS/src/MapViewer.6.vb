@@ -41,18 +41,18 @@ Partial Public Class MapViewer
         _Bars.AddCheckButton(_ToolBar, "In die Karte hineinzoomen", eMapMenu.ZoomIn, eIcons16.Zoom_In, Keys.Control Or Keys.Add, "ZI", lClick, False, "", "", False)
         _Bars.AddCheckButton(_ToolBar, "Aus der Karte herauszoomen", eMapMenu.ZoomOut, eIcons16.Zoom_Out, Keys.Control Or Keys.Subtract, "ZO", lClick, False, "", "", False)
         _Bars.AddCheckButton(_ToolBar, "Karte verschieben aktivieren", eMapMenu.Pan, eIcons16.DragHand16, Keys.None, "PA", lClick, True, "", "", False)
-        _Bars.AddCheckButton(_ToolBar, "Elemente auswählen aktivieren", eMapMenu.Select, eIcons16.SelectObject16, Keys.None, "SE", lClick, False, "", "", False)
-        _Bars.AddButton(_ToolBar, "Auf Fundpunkt zoomen", eMapMenu.ZoomFundpunkt, eIcons16.MapCenter16, Keys.None, "ZF", lClick, False, "", "", False)
+        _Bars.AddCheckButton(_ToolBar, "Elemente auswählen aktivieren", eMapMenu.SelectItems, eIcons16.SelectObject16, Keys.None, "SE", lClick, False, "", "", False)
+        _Bars.AddButton(_ToolBar, "Auf Fundpunkt zoomen", eMapMenu.ZoomToFundpunkt, eIcons16.MapCenter16, Keys.None, "ZF", lClick, False, "", "", False)
         _Bars.AddButton(_ToolBar, "Auf Geometrieobjekte zoomen", eMapMenu.ZoomGeometries, eIcons16.MapVectorFit16, Keys.None, "ZG", lClick, False, "", "", False)
-        _Bars.AddButton(_ToolBar, "Auf maximale Ausdehnung zoomen", eMapMenu.ZoomMaxExtent, eIcons16.MapMaxExtent16, Keys.None, "ZA", lClick, False, "", "", False)
-        _Bars.AddButton(_ToolBar, "Karte neu laden", eMapMenu.Reload, eIcons16.Refresh, Keys.F5, "RE", lClick, True, "", "", False)
+        _Bars.AddButton(_ToolBar, "Auf maximale Ausdehnung zoomen", eMapMenu.ZoomAll, eIcons16.MapMaxExtent16, Keys.None, "ZA", lClick, False, "", "", False)
+        _Bars.AddButton(_ToolBar, "Karte neu laden", eMapMenu.RefreshPic, eIcons16.Refresh, Keys.F5, "RE", lClick, True, "", "", False)
         _Bars.AddCheckButton(_ToolBar, "Geometriedaten anzeigen", eMapMenu.VectorVisible, eIcons16.MapVectorVisible16, Keys.None, "VE", lClick, True, "", "", False)
-        _Bars.AddCheckButton(_ToolBar, "Polygone ausfüllen", eMapMenu.PolygonFill, eIcons16.MapVectorPolygonFill16, Keys.None, "PF", lClick, False, "", "", False)
-        _Bars.AddCheckButton(_ToolBar, "Raster darstellen", eMapMenu.ShowRaster, eIcons16.PixelGrid16, Keys.None, "RA", lClick, False, "", "", False)
-        _Bars.AddCheckButton(_ToolBar, "Kachelgrenzen darstellen", eMapMenu.ShowGrid, eIcons16.MapTileBorders16, Keys.None, "KG", lClick, False, "", "", False)
+        _Bars.AddCheckButton(_ToolBar, "Polygone ausfüllen", eMapMenu.DrawPolygonFill, eIcons16.MapVectorPolygonFill16, Keys.None, "PF", lClick, False, "", "", False)
+        _Bars.AddCheckButton(_ToolBar, "Raster darstellen", eMapMenu.DrawRaster, eIcons16.PixelGrid16, Keys.None, "RA", lClick, False, "", "", False)
+        _Bars.AddCheckButton(_ToolBar, "Kachelgrenzen darstellen", eMapMenu.DrawTileBorders, eIcons16.MapTileBorders16, Keys.None, "KG", lClick, False, "", "", False)
         _Bars.AddButton(_ToolBar, "Kartenbild speichern", eMapMenu.SavePicture, eIcons16.SaveImage16, Keys.None, "SP", lClick, False, "", "", False)
-        _Bars.AddButton(_ToolBar, "Kartendaten exportieren", eMapMenu.ExportJson, eIcons16.Export, Keys.None, "EX", lClick, True, "", "", False)
-        _Bars.AddButton(_ToolBar, "Kartendaten importieren", eMapMenu.ImportJson, eIcons16.Import, Keys.None, "IM", lClick, False, "", "", False)
+        _Bars.AddButton(_ToolBar, "Kartendaten exportieren", eMapMenu.ExportMapData, eIcons16.Export, Keys.None, "EX", lClick, True, "", "", False)
+        _Bars.AddButton(_ToolBar, "Kartendaten importieren", eMapMenu.ImportMapData, eIcons16.Import, Keys.None, "IM", lClick, False, "", "", False)
 
         Dim MapSub As BarSubItem = _Bars.AddSubMenu(_ToolBar, "Kartentyp", eMapMenu.MapType, "KT", True, "", "")
         Dim OverSub As BarSubItem = _Bars.AddSubMenu(_ToolBar, "Datenlayer", eMapMenu.Overlays, "DL", False, "", "")
@@ -91,19 +91,19 @@ Partial Public Class MapViewer
             Case eMapMenu.Pan
                 MapFunction = eMapFunction.Pan
 
-            Case eMapMenu.Select
+            Case eMapMenu.SelectItems
                 MapFunction = eMapFunction.SelectItems
 
-            Case eMapMenu.ZoomFundpunkt
+            Case eMapMenu.ZoomToFundpunkt
                 ZoomToFundpunkt()
 
             Case eMapMenu.ZoomGeometries
                 ZoomToGeometries()
 
-            Case eMapMenu.ZoomMaxExtent
+            Case eMapMenu.ZoomAll
                 ZoomToProviderExtent()
 
-            Case eMapMenu.Reload
+            Case eMapMenu.RefreshPic
                 ' Tiles of the current view are deleted first, so the forced refresh loads them
                 ' again.
                 DoDeleteMapViewTiles()
@@ -114,18 +114,18 @@ Partial Public Class MapViewer
                 RefreshVectorVisible()
                 RefreshButtons()
 
-            Case eMapMenu.PolygonFill
+            Case eMapMenu.DrawPolygonFill
                 DrawPolygonFill = Not DrawPolygonFill
                 RefreshDrawPolygonFill()
                 RefreshButtons()
 
-            Case eMapMenu.ShowRaster
+            Case eMapMenu.DrawRaster
                 IsShowRaster = Not IsShowRaster
                 ' Redraws only once a map exists; before that the flag is simply stored.
                 If IsInitMap Then RefreshMap(False)
                 RefreshButtons()
 
-            Case eMapMenu.ShowGrid
+            Case eMapMenu.DrawTileBorders
                 IsShowKachelgrenzen = Not IsShowKachelgrenzen
                 RefreshButtons()
 
@@ -162,11 +162,11 @@ Partial Public Class MapViewer
         ' The bars are built lazily, because InitControl and InitMap can each be the first caller.
         If _Bars Is Nothing Then BuildBars()
 
-        _Bars.IsVisible(eMapMenu.ExportJson) = False
-        _Bars.IsVisible(eMapMenu.ImportJson) = False
-        _Bars.IsVisible(eMapMenu.ZoomMaxExtent) = True
+        _Bars.IsVisible(eMapMenu.ExportMapData) = False
+        _Bars.IsVisible(eMapMenu.ImportMapData) = False
+        _Bars.IsVisible(eMapMenu.ZoomAll) = True
         _Bars.IsVisible(eMapMenu.ZoomGeometries) = False
-        _Bars.IsVisible(eMapMenu.ZoomFundpunkt) = False
+        _Bars.IsVisible(eMapMenu.ZoomToFundpunkt) = False
 
         _StatusKarte = ""
         _StatusZoomLang = ""
@@ -236,7 +236,7 @@ Partial Public Class MapViewer
             Dim LastKartenName As String = Registry.Get34uFormSetting(AppTitle, RegistryName, "GMap_LastMapType", DefaultKartenname)
             ' An excluded map is replaced by the default and the default is stored, so the next
             ' start does not pick it again.
-            If ExcludeMaps.Contains(clsGlobalFunctions.FormatGUID_Std(LastKartenName)) Then
+            If ExcludeMaps.Contains(NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(LastKartenName)) Then
                 Registry.Save34uFormSetting(AppTitle, RegistryName, "GMap_LastMapType", DefaultKartenname)
                 LastKartenName = DefaultKartenname
             End If

@@ -193,10 +193,10 @@ Partial Public Class MapViewer
         If IsShowRaster Then
             ' weiter fortfahren
             Select Case RasterType
-                Case clsFunctions.eRasterType.LAEA1RASTER
+                Case clsFunctions.eRasterType.Germany_ETRS_LAEA_1
                     ' The cell list is requested for the current view bounds in WGS84.
                     Rasterliste = Func.GetLAEA1Items(MapControl.Ausschnitt.Links, MapControl.Ausschnitt.Unten, MapControl.Ausschnitt.Rechts, MapControl.Ausschnitt.Oben, clsCoordinateSystems.Proj4_WGS84)
-                Case clsFunctions.eRasterType.LAEA10RASTER
+                Case clsFunctions.eRasterType.Germany_ETRS_LAEA_10
                     Rasterliste = Func.GetLAEA10Items(MapControl.Ausschnitt.Links, MapControl.Ausschnitt.Unten, MapControl.Ausschnitt.Rechts, MapControl.Ausschnitt.Oben, clsCoordinateSystems.Proj4_WGS84)
                 Case Else
                     Rasterliste = Func.GetTK25Items(MapControl.Ausschnitt.Links, MapControl.Ausschnitt.Unten, MapControl.Ausschnitt.Rechts, MapControl.Ausschnitt.Oben, clsCoordinateSystems.Proj4_WGS84)
@@ -238,7 +238,7 @@ Partial Public Class MapViewer
                     RasterRechtsPoint = MapControl.NachBildschirm(New PunktLatLng((RasterPosUnten + RasterPosOben) / 2, RasterPosRechts))
                     'Rasterzellen isoliert anzeigen: ab welchem Abstand in Pixeln Rand, Schraffur und Nummern gezeichnet werden.
                     Select Case RasterType
-                        Case clsFunctions.eRasterType.LAEA10RASTER
+                        Case clsFunctions.eRasterType.Germany_ETRS_LAEA_10
                             If RasterMittePoint.X < 0 AndAlso RasterMittePoint.Y < 0 AndAlso RasterRechtsPoint.X < 0 AndAlso RasterRechtsPoint.Y < 0 Then
 
                             Else
@@ -278,7 +278,7 @@ Partial Public Class MapViewer
             ' Above 1000 px (LAEA 10 km) or 200 px (other grids) the single centred number and
             ' small hatching give way to sub-grid crosses and one text per sub-cell. intDiffGrid
             ' is the number of subdivisions per edge.
-            If RasterType = clsFunctions.eRasterType.LAEA10RASTER Then
+            If RasterType = clsFunctions.eRasterType.Germany_ETRS_LAEA_10 Then
                 'LAEA 10km
                 If RasterRechtsPoint.X - RasterMittePoint.X > 1000 Then
                     'Rasterzahlen größer
@@ -409,7 +409,7 @@ Partial Public Class MapViewer
                 If IsShowRasterBorderBigX Then
                     Rastertext = item.Value
                     Select Case RasterType
-                        Case clsFunctions.eRasterType.LAEA10RASTER
+                        Case clsFunctions.eRasterType.Germany_ETRS_LAEA_10
                             ' 3035 is the EPSG code of the ETRS89 LAEA Europe grid. Sub-cell text
                             ' positions come in the grid's own system and are projected back to
                             ' WGS84 before the screen transform.
@@ -460,7 +460,7 @@ Partial Public Class MapViewer
 
                 'Punkte Linien und Polygone, Beschriftung auf dem Punkt
                 Select Case ebene.FeatureType
-                    Case Geometrieart.Polygon, Geometrieart.Linestring
+                    Case Geometrieart.Flaeche, Geometrieart.Linie
                         If ebene.Overlay IsNot Nothing Then
                             For Each Text_Marker In ebene.Overlay.Markierungen
                                 Text_Punkt = MapControl.NachBildschirm(Text_Marker.Position)

@@ -626,7 +626,7 @@ Partial Public Class MapViewer
 	Private Sub MapControl_MouseUp(sender As Object, e As MouseEventArgs) Handles MapControl.MouseUp
 		Dim oTo As PunktLatLng = Me.MapControl.NachKoordinate(e.X, e.Y)
 		Dim oFrom As PunktLatLng = New PunktLatLng()
-		Dim oPntE As Point
+		Dim oPntE As System.Drawing.Point
 
 		' Only a left release acts; a right or middle release changes nothing here.
 		Select Case e.Button
@@ -638,10 +638,10 @@ Partial Public Class MapViewer
 
 		Select Case _MapFunction
 			Case eMapFunction.IdentifyItems
-				oPntE = New Point(e.X, e.Y)
+				oPntE = New System.Drawing.Point(e.X, e.Y)
 				If _IdentifyWMSKey <> "" Then
 					Me.DoIdentifyItemsWMS(oPntE, _IdentifyWMSKey)
-					_MapUserStartPoint = New Point()
+					_MapUserStartPoint = New System.Drawing.Point()
 					_MapUserRect = Rectangle.Empty
 				Else
 					' A start pixel of (0,0) stands for no start, so a press on the very top-left
@@ -654,12 +654,12 @@ Partial Public Class MapViewer
 						oFrom.Lat = 0
 					End If
 					Call Me.DoIdentifyItems(oFrom, oTo, oPntE)
-					_MapUserStartPoint = New Point()
+					_MapUserStartPoint = New System.Drawing.Point()
 					_MapUserRect = Rectangle.Empty
 				End If
 
 			Case eMapFunction.IdentifyItemsWMS
-				oPntE = New Point(e.X, e.Y)
+				oPntE = New System.Drawing.Point(e.X, e.Y)
 				Me.DoIdentifyItemsWMS(oPntE, "")
 
 			Case eMapFunction.MapClick
@@ -671,7 +671,7 @@ Partial Public Class MapViewer
 	Private Sub cboOverlays_Popup()
 		Dim oItem As BarSubItem
 
-		oItem = _Bars.GetSubItem(Bars.eareBars.Overlays)
+		oItem = _Bars.GetSubItem(eMapMenu.Overlays)
 		If oItem Is Nothing Then
 			Exit Sub
 		End If

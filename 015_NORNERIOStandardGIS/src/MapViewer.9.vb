@@ -21,6 +21,7 @@ Partial Public Class MapViewer
     Public Delegate Sub SelectOverlayLayersEventHandler()
 
     Public Enum eGeometrieTypes As Integer
+        None = 0
         Points = 1
         Lines = 2
         Polygons = 3

@@ -142,7 +142,7 @@ End Sub
     Private _AppTitle As String
     Private _AppType As Integer
 
-    Private _Ressourcen As NORNERIO.Standard.RessourcenFiles.clsRessourcen 'Referenz auf Ressourcen-Objekt
+    Private _Ressourcen As New NORNERIO.Standard.RessourcenFiles.clsRessourcen 'Referenz auf Ressourcen-Objekt
     Private _Bars As NORNERIO.Standard.DevEx.clsBars 'Referenz auf DevEx-Menüleisten und Statusleisten Objekt
     Private _ToolBar As DevExpress.XtraBars.Bar
     Private _StatusBar As DevExpress.XtraBars.Bar
@@ -164,8 +164,8 @@ End Sub
     Private _StatusGekuerztBreite As Integer
     Private _StatusGekuerzt As String
 
-    Private _StatusSymbole As Dictionary(Of eMapMenu, NORNERIO.Standard.RessourcenFiles.eIcons16)
-    Private _StatusHinweise As Dictionary(Of eMapMenu, String)
+    Private _StatusSymbole As New Dictionary(Of eMapMenu, NORNERIO.Standard.RessourcenFiles.eIcons16)
+    Private _StatusHinweise As New Dictionary(Of eMapMenu, String)
 
     Public Event ItemClicked As ItemClickedEventHandler
     Public Event MouseClicked As MouseClickedEventHandler
@@ -185,10 +185,10 @@ End Sub
     Private _Acc As NORNERIO.Standard.Components.clsAccess
     Private _FactoryClass As clsGeometryFactory
 
-    Private _MapUserStartPoint As Point 'Punkt für das Starten von Formen
-    Private _MapUserCurrentPoint As Point 'Punkt für das Zeichnen von Formen
+    Private _MapUserStartPoint As System.Drawing.Point 'Punkt für das Starten von Formen
+    Private _MapUserCurrentPoint As System.Drawing.Point 'Punkt für das Zeichnen von Formen
     Private _MapUserRect As Rectangle
-    Private _MapUserPoints As List(Of PunktLatLng)
+    Private _MapUserPoints As New List(Of PunktLatLng)
     Private _MapUserColor As Color
     Private _MapUserDashStyle As Drawing2D.DashStyle
     Private _MapUserWidth As Integer
@@ -246,11 +246,11 @@ End Sub
 
     Private _OverlayFindspot As WebTile.Steuerung.Kartenebene
     Private _OverlaySelection As WebTile.Steuerung.Kartenebene
-    Private _Overlays As Dictionary(Of String, clsMapOverlay)
-    Private _LayerPositions As Dictionary(Of String, Integer)
-    Private _UpdateVisibleLayers As List(Of String)
+    Private _Overlays As New Dictionary(Of String, clsMapOverlay)
+    Private _LayerPositions As New Dictionary(Of String, Integer)
+    Private _UpdateVisibleLayers As New List(Of String)
 
-    Private _OverlayMaps As Dictionary(Of String, clsWMSService) 'Kartemnen verfügbar in der Overlayebene
+    Private _OverlayMaps As New Dictionary(Of String, clsWMSService) 'Kartemnen verfügbar in der Overlayebene
 
     Private _IsMouseDown As Boolean
     Private _Last_ZoomStep As Double

@@ -7,7 +7,7 @@ Imports DotSpatial.Projections
 ''' public lookup first maps alias codes through _EPSGAlias, so an alias returns the data of its
 ''' target code.
 ''' </summary>
-Public Class clsCoordinateSystems
+Partial Public Class clsCoordinateSystems
 
   'see also : EPSG.io, for the datum conversion: http://spatialreference.org/ref/epsg/31468/ 
 

@@ -42,6 +42,7 @@ Partial Public Class clsFunctions
         Germany_Geo_Minutes = 5
         Germany_Geo_Minutes_Nord_Sued = 6
         Germany_Mattfeld = 8
+        TopoKarte100 = 9
     End Enum
 
     ''' <summary>

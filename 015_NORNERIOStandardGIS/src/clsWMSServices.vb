@@ -7,7 +7,7 @@ Imports NORNERIO.Standard.BaseClasses
 ''' Die WMS-Dienste eines Programms, geladen aus tblConfigWMS und aus .mwsx-Dateien. Wählt für einen
 ''' Ausschnitt den Dienst der eingestellten Gruppe (Group) und des Bundeslandes.
 ''' </summary>
-Public Class clsWMSServices
+Partial Public Class clsWMSServices
     Implements IEnumerable(Of clsWMSService)
 
     Private ReadOnly _Services As New List(Of clsWMSService)

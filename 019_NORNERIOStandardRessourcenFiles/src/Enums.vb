@@ -69,4 +69,5 @@ Public Enum eIcons
     Biberrevier_Bau_besetzt = 4026
     Biberrevier_Bau_unbesetzt = 4027
     Eye = 4028
+    Globus64 = 10663
 End Enum

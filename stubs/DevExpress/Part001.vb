@@ -65,3 +65,19 @@ Namespace DevExpress.XtraLayout
         Public ReadOnly Property OptionsToolTip As New LayoutItemToolTipOptions
     End Class
 End Namespace
+
+Namespace DevExpress.XtraWizard
+    Partial Public Class WizardControl
+        Implements System.ComponentModel.ISupportInitialize
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
+    End Class
+End Namespace
+
+Namespace DevExpress.XtraEditors.ButtonsPanelControl
+    Partial Public Class ButtonImageOptions
+        Public Property ImageList As Object
+    End Class
+End Namespace

@@ -80,3 +80,36 @@ Namespace DevExpress.XtraLayout
         Public Property TextAlignMode As TextAlignModeItem = TextAlignModeItem.UseParentOptions
     End Class
 End Namespace
+
+Namespace DevExpress.XtraLayout
+    Partial Public Class LayoutControlGroup
+        Public ReadOnly Property OptionsToolTip As New LayoutItemToolTipOptions
+    End Class
+End Namespace
+
+Namespace DevExpress.Utils
+    Partial Public Class ToolTipItemCollection
+        Public Function AddSeparator() As ToolTipItem
+            Return Add("")
+        End Function
+    End Class
+End Namespace
+
+Namespace DevExpress.XtraEditors
+    Partial Public Class CheckEdit
+        Private _SuperTip As DevExpress.Utils.SuperToolTip
+        Private _SuperTipAnzeige As ToolTip
+
+        ''' <summary>The tooltip's texts show as the check box's WinForms tooltip.</summary>
+        Public Property SuperTip As DevExpress.Utils.SuperToolTip
+            Get
+                Return _SuperTip
+            End Get
+            Set(value As DevExpress.Utils.SuperToolTip)
+                _SuperTip = value
+                If _SuperTipAnzeige Is Nothing Then _SuperTipAnzeige = New ToolTip
+                _SuperTipAnzeige.SetToolTip(_Box, If(value Is Nothing, "", value.ToString()))
+            End Set
+        End Property
+    End Class
+End Namespace

@@ -476,3 +476,38 @@ Public Module LayoutItemsExtensions
         Return items.FirstOrDefault(Function(i) i.Name = name)
     End Function
 End Module
+
+Namespace DevExpress.XtraLayout
+    Partial Public Class LayoutControl
+        Private _UpdateLockCount As Integer = 0
+        ''' <summary>True between BeginUpdate and the matching EndUpdate.</summary>
+        Public ReadOnly Property IsUpdateLocked As Boolean
+            Get
+                Return _UpdateLockCount > 0
+            End Get
+        End Property
+    End Class
+End Namespace
+
+Namespace DevExpress.XtraEditors
+    ''' <summary>Scrolling container; the work is WinForms' ScrollableControl.</summary>
+    Public Class XtraScrollableControl
+        Inherits System.Windows.Forms.ScrollableControl
+    End Class
+End Namespace
+
+Namespace DevExpress.XtraLayout
+    Partial Public Class LayoutControlGroup
+        ''' <summary>The caption image, kept in CaptionImageOptions.</summary>
+        Public Property CaptionImage As Image
+            Get
+                Return CaptionImageOptions.Image
+            End Get
+            Set(value As Image)
+                CaptionImageOptions.Image = value
+                Changed()
+            End Set
+        End Property
+        Public Property CaptionImageVisible As Boolean = True
+    End Class
+End Namespace

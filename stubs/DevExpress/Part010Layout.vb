@@ -430,10 +430,12 @@ Namespace DevExpress.XtraLayout
         End Sub
 
         Public Sub BeginUpdate()
+            _UpdateLockCount += 1
             SuspendLayout()
         End Sub
 
         Public Sub EndUpdate()
+            If _UpdateLockCount > 0 Then _UpdateLockCount -= 1
             ResumeLayout(True)
         End Sub
 

@@ -193,7 +193,7 @@ Namespace DevExpress.XtraBars
     End Class
 
     ''' <summary>A sub-menu: its links show as the drop-down entries.</summary>
-    Public Class BarSubItem
+    Partial Public Class BarSubItem
         Inherits BarItem
         Public ReadOnly Property ItemLinks As New BarItemLinkCollection
 
@@ -214,7 +214,7 @@ Namespace DevExpress.XtraBars
         Public Property UseWholeRow As Boolean
     End Class
 
-    Public Class BarManagerItems
+    Partial Public Class BarManagerItems
         Inherits System.Collections.ObjectModel.Collection(Of BarItem)
     End Class
 
@@ -238,6 +238,7 @@ Namespace DevExpress.XtraBars
             If TypeOf item Is BarSubItem OrElse (btn IsNot Nothing AndAlso btn.DropDownControl IsNot Nothing AndAlso btn.ActAsDropDown) Then
                 Dim dd As New ToolStripDropDownButton With {.ShowDropDownArrow = True}
                 dd.DropDownItems.Add(New ToolStripSeparator)
+                AddHandler dd.DropDownOpening, Sub() TryCast(item, BarSubItem)?.OnPopup()
                 AddHandler dd.DropDownOpening, Sub() FillMenu(dd.DropDownItems, LinksOf(item))
                 tsi = dd
             ElseIf TypeOf item Is BarStaticItem Then
@@ -329,7 +330,7 @@ Namespace DevExpress.XtraBars
     End Module
 
     ''' <summary>A tool or status bar of a BarManager, shown as a ToolStrip docked on the manager's form.</summary>
-    Public Class Bar
+    Partial Public Class Bar
         Inherits Component
 
         Private _DockStyle As BarDockStyle = BarDockStyle.Top

@@ -28,7 +28,7 @@ Namespace DevExpress.XtraBars.Ribbon
         Public ReadOnly Property ItemLinks As New BarItemLinkCollection
     End Class
 
-    Public Class RibbonPageGroupCollection
+    Partial Public Class RibbonPageGroupCollection
         Inherits System.Collections.ObjectModel.Collection(Of RibbonPageGroup)
     End Class
 
@@ -82,7 +82,7 @@ Namespace DevExpress.XtraBars.Ribbon
         End Sub
     End Class
 
-    Public Class RibbonPageCollection
+    Partial Public Class RibbonPageCollection
         Inherits System.Collections.ObjectModel.Collection(Of RibbonPage)
 
         Private ReadOnly _Ribbon As RibbonControl
@@ -113,7 +113,7 @@ Namespace DevExpress.XtraBars.Ribbon
         Inherits BarButtonItem
     End Class
 
-    Public Class RibbonControl
+    Partial Public Class RibbonControl
         Inherits TabControl
         Implements ISupportInitialize
 

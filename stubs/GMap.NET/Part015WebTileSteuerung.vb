@@ -38,7 +38,7 @@ Namespace NORNERIO.Standard.WebTile.Steuerung
     End Enum
 
     ''' <summary>A point marker on the map.</summary>
-    Public Class Markierung
+    Partial Public Class Markierung
         Inherits GMapMarker
 
         Public Sub New(punkt As PunktLatLng)

@@ -21,3 +21,9 @@ Namespace ComponentFactory.Krypton.Toolkit
         End Function
     End Class
 End Namespace
+
+Namespace ComponentFactory.Krypton.Toolkit
+    Partial Public Class KryptonHeaderGroup
+        Public Property GroupBackStyle As PaletteBackStyle = PaletteBackStyle.ControlClient
+    End Class
+End Namespace

@@ -94,4 +94,20 @@ Namespace ComponentFactory.Krypton.Toolkit
         Public Property BackStyle As PaletteBackStyle = PaletteBackStyle.InputControlFormList
     End Class
 
+    ''' <summary>A thin divider bar between docked panels; style settings are stored only.</summary>
+    Public Class KryptonSeparator
+        Inherits Splitter
+        Public Property SeparatorStyle As SeparatorStyle = SeparatorStyle.LowProfile
+        Public Property DrawMoveIndicator As Boolean = True
+        Public Property Orientation As Orientation
+            Get
+                Return If(Dock = DockStyle.Top OrElse Dock = DockStyle.Bottom, Orientation.Horizontal, Orientation.Vertical)
+            End Get
+            Set(value As Orientation)
+                If value = Orientation.Horizontal AndAlso (Dock = DockStyle.Left OrElse Dock = DockStyle.Right) Then Dock = DockStyle.Top
+                If value = Orientation.Vertical AndAlso (Dock = DockStyle.Top OrElse Dock = DockStyle.Bottom) Then Dock = DockStyle.Left
+            End Set
+        End Property
+    End Class
+
 End Namespace

@@ -29,6 +29,7 @@ Namespace ComponentFactory.Krypton.Toolkit
         ContextMenuForm = 4
         CustomPrimary = 34 : FormLowProfile = 35 : GridBackgroundLowProfile = 36 : HeaderForm = 37
         ControlCustom1 = 5
+        PanelSystemCustom1 = 6
     End Enum
 
     Public Enum PaletteState
@@ -150,6 +151,7 @@ Namespace ComponentFactory.Krypton.Toolkit
         HighInternalProfile
         Custom1
         Custom2
+        FormLabelGroup
     End Enum
 
     Public Enum ButtonEnabled

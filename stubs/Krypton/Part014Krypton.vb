@@ -219,6 +219,35 @@ Namespace ComponentFactory.Krypton.Toolkit
                 MyBase.SplitterDistance = Math.Max(Panel1MinSize, Math.Min(value, max))
             End Set
         End Property
+
+        Private _InSplitterMoved As Boolean
+        Private _SplitterMovedHooked As Boolean
+        Private _SplitterMovedHandlers As SplitterEventHandler
+
+        ''' <summary>Mono raises SplitterMoved on every set; a handler that sets the distance again is not called again from inside itself.</summary>
+        Public Shadows Custom Event SplitterMoved As SplitterEventHandler
+            AddHandler(value As SplitterEventHandler)
+                If Not _SplitterMovedHooked Then AddHandler MyBase.SplitterMoved, AddressOf RaiseSplitterMovedOnce
+                _SplitterMovedHooked = True
+                _SplitterMovedHandlers = CType([Delegate].Combine(_SplitterMovedHandlers, value), SplitterEventHandler)
+            End AddHandler
+            RemoveHandler(value As SplitterEventHandler)
+                _SplitterMovedHandlers = CType([Delegate].Remove(_SplitterMovedHandlers, value), SplitterEventHandler)
+            End RemoveHandler
+            RaiseEvent(sender As Object, e As SplitterEventArgs)
+                If _SplitterMovedHandlers IsNot Nothing Then _SplitterMovedHandlers(sender, e)
+            End RaiseEvent
+        End Event
+
+        Private Sub RaiseSplitterMovedOnce(sender As Object, e As SplitterEventArgs)
+            If _InSplitterMoved Then Return
+            _InSplitterMoved = True
+            Try
+                RaiseEvent SplitterMoved(sender, e)
+            Finally
+                _InSplitterMoved = False
+            End Try
+        End Sub
     End Class
 
 End Namespace

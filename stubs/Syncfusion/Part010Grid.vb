@@ -44,10 +44,10 @@ Namespace Syncfusion.Grouping
 
     ''' <summary>A data row of the table, read by field name.</summary>
     Partial Public Class Record
-        Friend ReadOnly Item As Object
+        Friend ReadOnly DataItem As Object
         Friend ReadOnly Owner As GridGroupingControl
         Friend Sub New(owner As GridGroupingControl, item As Object)
-            Me.Owner = owner : Me.Item = item
+            Me.Owner = owner : Me.DataItem = item
         End Sub
         Default Public ReadOnly Property Value(fieldName As String) As Object
             Get
@@ -55,12 +55,12 @@ Namespace Syncfusion.Grouping
             End Get
         End Property
         Public Function GetValue(fieldName As String) As Object
-            Dim p = TypeDescriptor.GetProperties(Item).Find(fieldName, True)
-            Return p?.GetValue(Item)
+            Dim p = TypeDescriptor.GetProperties(DataItem).Find(fieldName, True)
+            Return p?.GetValue(DataItem)
         End Function
         ''' <summary>The model row index the record is shown in, -1 when filtered out.</summary>
         Public Function GetRowIndex() As Integer
-            Dim i = Owner.RowOf(Item)
+            Dim i = Owner.RowOf(DataItem)
             Return If(i < 0, -1, i + Owner.TableModel.HeaderRows)
         End Function
         Public ReadOnly Property ParentRecord As Record
@@ -69,14 +69,14 @@ Namespace Syncfusion.Grouping
             End Get
         End Property
         Public Function GetData() As Object
-            Return Item
+            Return DataItem
         End Function
         Public Overrides Function Equals(obj As Object) As Boolean
             Dim r = TryCast(obj, Record)
-            Return r IsNot Nothing AndAlso Object.Equals(r.Item, Item)
+            Return r IsNot Nothing AndAlso Object.Equals(r.DataItem, DataItem)
         End Function
         Public Overrides Function GetHashCode() As Integer
-            Return If(Item Is Nothing, 0, Item.GetHashCode)
+            Return If(DataItem Is Nothing, 0, DataItem.GetHashCode)
         End Function
     End Class
 
@@ -199,7 +199,7 @@ Namespace Syncfusion.Grouping
             _Grid.Dgv.ClearSelection()
         End Sub
         Public Sub Add(record As Record)
-            Dim i = _Grid.RowOf(record?.Item)
+            Dim i = _Grid.RowOf(record?.DataItem)
             If i >= 0 Then _Grid.Dgv.Rows(i).Selected = True
         End Sub
         Public Sub AddRange(records As IEnumerable(Of Record))
@@ -397,7 +397,7 @@ Namespace Syncfusion.Windows.Forms.Grid
     End Class
 
     ''' <summary>Looks of a cell kind; the grid reads the colours, alignment and wrapping when it paints.</summary>
-    Public Class GridStyleInfo
+    Partial Public Class GridStyleInfo
         Public Property TextColor As Color = Color.Empty
         Public Property BackColor As Color = Color.Empty
         Public Property Interior As Syncfusion.Drawing.BrushInfo
@@ -474,6 +474,7 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
         RowHeaderCell
         GroupCaptionCell
         FilterBarCell
+        GroupBottomCaptionCell
     End Enum
 
     Public Class GridRecord
@@ -482,7 +483,7 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
             MyBase.New(owner, item)
         End Sub
         Public Function IsSelected() As Boolean
-            Dim i = Owner.RowOf(Item)
+            Dim i = Owner.RowOf(DataItem)
             Return i >= 0 AndAlso Owner.Dgv.Rows(i).Selected
         End Function
     End Class
@@ -627,7 +628,7 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
         Public Property CaptionRowHeight As Integer = 22
     End Class
 
-    Public Class GridTableDescriptor
+    Partial Public Class GridTableDescriptor
         Public Sub New()
             VisibleColumns.Owner = Me
         End Sub
@@ -770,7 +771,7 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
             End Set
         End Property
         Public Sub ScrollInView(record As Record)
-            Dim i = _Grid.RowOf(record?.Item)
+            Dim i = _Grid.RowOf(record?.DataItem)
             If i >= 0 AndAlso Not Rows(i).Displayed Then FirstDisplayedScrollingRowIndex = i
         End Sub
         ''' <summary>Model row and column under a point of this control.</summary>
@@ -879,7 +880,7 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
         End Sub
     End Class
 
-    Public Class GridColWidths
+    Partial Public Class GridColWidths
         Private ReadOnly _Grid As GridGroupingControl
         Friend Sub New(grid As GridGroupingControl)
             _Grid = grid
@@ -909,7 +910,7 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
     End Class
 
     ''' <summary>The cells by model index: header rows first, then the records; column 0 is the row header.</summary>
-    Public Class GridTableModel
+    Partial Public Class GridTableModel
         Private ReadOnly _Grid As GridGroupingControl
         Friend Sub New(grid As GridGroupingControl)
             _Grid = grid

@@ -18,11 +18,11 @@ Namespace Syncfusion.Grouping
     Partial Public Class Record
         ''' <summary>Writes a field of the underlying row (code-side; RecordValueChanging is raised for edits typed into the grid).</summary>
         Public Sub SetValue(fieldName As String, value As Object)
-            Dim drv = TryCast(Item, DataRowView)
+            Dim drv = TryCast(DataItem, DataRowView)
             If drv IsNot Nothing Then
                 drv.Row(fieldName) = If(value, DBNull.Value)
             Else
-                TypeDescriptor.GetProperties(Item).Find(fieldName, True)?.SetValue(Item, value)
+                TypeDescriptor.GetProperties(DataItem).Find(fieldName, True)?.SetValue(DataItem, value)
             End If
         End Sub
     End Class

@@ -643,7 +643,7 @@ Public Class frmAssiExportMBCSMasterData
 	''' The parameters are passed ByRef and configure the dialog the control opens. An empty name is
 	''' replaced by a dated default in the Documents folder, in the same form InitForm builds.
 	''' </summary>
-	Private Sub txtFileName_FileDialog(ByRef Cancel As Boolean, ByRef DialogType As Eingabe.eDialogType, ByRef Title As String, ByRef FileFilter As String, ByRef FilterIndex As Integer, ByRef sFileName As String, ByRef OverwritePromt As Boolean) Handles txtFileName.FileDialog
+	Private Sub txtFileName_FileDialog(ByRef Cancel As Boolean, ByRef DialogType As NORNERIO.Standard.Controls.DevEx.Eingabe.eDialogType, ByRef Title As String, ByRef FileFilter As String, ByRef FilterIndex As Integer, ByRef sFileName As String, ByRef OverwritePromt As Boolean) Handles txtFileName.FileDialog
 		Cancel = False
 		sFileName = txtFileName.Value
 		If sFileName.Trim = "" Then
@@ -652,7 +652,7 @@ Public Class frmAssiExportMBCSMasterData
 			sFileName &= Now.ToString("yyyy-MM-dd") & "_MBCS_Export.mbs"
 		End If
 
-		DialogType = Eingabe.eDialogType.SaveFileDialog
+		DialogType = NORNERIO.Standard.Controls.DevEx.Eingabe.eDialogType.SaveFileDialog
 		Title = "MultiBaseCS-Datenbank exportieren ..."
 		If optXML.Checked Then
 			FileFilter = "Extensible Markup Language-Datei (*.xml)|*.xml"

@@ -124,7 +124,7 @@ Partial Class frmAssiLicense
         Me.txtUserName.AccessibleName = "Benutzername"
         Me.txtUserName.AccessibleNameTextBox = ""
         Me.txtUserName.AccessibleRole = System.Windows.Forms.AccessibleRole.Text
-        Me.txtUserName.AllowedChars = Nothing
+        Me.txtUserName.AllowedChars = ""
         Me.txtUserName.BorderStyle = DevExpress.XtraEditors.Controls.BorderStyles.NoBorder
         Me.txtUserName.IsReadOnly = False
         Me.txtUserName.Location = New System.Drawing.Point(95, 35)
@@ -140,7 +140,7 @@ Partial Class frmAssiLicense
         Me.txtPassword.AccessibleDescription = "Kennwort Ihres MultiBaseCS Benutzerkontos."
         Me.txtPassword.AccessibleName = "Kennwort"
         Me.txtPassword.AccessibleRole = System.Windows.Forms.AccessibleRole.Text
-        Me.txtPassword.AllowedChars = Nothing
+        Me.txtPassword.AllowedChars = ""
         Me.txtPassword.BorderStyle = DevExpress.XtraEditors.Controls.BorderStyles.NoBorder
         Me.txtPassword.IsReadOnly = False
         Me.txtPassword.Location = New System.Drawing.Point(95, 66)

@@ -33,7 +33,7 @@ Public Class frmAssiQueryDatumsbereich
             ' Returns an empty string when neither date is set or the DBMS is not one of the three
             ' below. Callers must check for that before appending the clause.
             Select Case _App.Database.DBMS
-                Case Standard.BaseClasses.Enums.eDBMS.eDBM_PGSQL
+                Case Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                     'PostgreSQL (Beachten Sie die Nutzung von datetime und date)
                     If DatumStart.HasValue AndAlso DatumEnde.HasValue Then
                         ' The ::date cast drops the time part of the field, so BETWEEN includes
@@ -45,7 +45,7 @@ Public Class frmAssiQueryDatumsbereich
                     ElseIf DatumEnde.HasValue Then
                         sbFilter.Append("#FIELDDATUM#::date <= to_date('" + DatumEnde.Value.ToString("dd.MM.yyyy") + "','dd.mm.yyyy')")
                     End If
-                Case Standard.BaseClasses.Enums.eDBMS.eDBM_Oracle
+                Case Standard.BaseClasses.Enums.eDBMS.eOracle
                     'Oracle
                     If DatumStart.HasValue AndAlso DatumEnde.HasValue Then
                         ' trunc removes the time of day, for the same whole-day comparison as
@@ -56,7 +56,7 @@ Public Class frmAssiQueryDatumsbereich
                     ElseIf DatumEnde.HasValue Then
                         sbFilter.Append("trunc(#FIELDDATUM#) <= to_date('" + DatumEnde.Value.ToString("dd.MM.yyyy") + "','dd.mm.yyyy')")
                     End If
-                Case Standard.BaseClasses.Enums.eDBMS.eDBM_MSSQLSERVER
+                Case Standard.BaseClasses.Enums.eDBMS.eSQLServer
                     'MS SQL Server
                     If DatumStart.HasValue AndAlso DatumEnde.HasValue Then
                         ' Dates are written year-month-day (yyyy-MM-dd) so SQL Server reads them
@@ -74,13 +74,13 @@ Public Class frmAssiQueryDatumsbereich
             ' Any mode other than these four leaves the #FIELDDATUM# placeholder unreplaced in the
             ' returned text.
             Select Case FilterModus
-                Case BaseClasses.clsBeobachtungenList.eFilterModus.eFM_DatumAenderung
+                Case BaseClasses.clsBeobachtungenList.eFilterModus.Datum_Aenderung
                     sFilter = sFilter.Replace("#FIELDDATUM#", "tblDaten.Date_Changed")
-                Case BaseClasses.clsBeobachtungenList.eFilterModus.eFM_DatumErstellung
+                Case BaseClasses.clsBeobachtungenList.eFilterModus.Datum_Beobachtung
                     sFilter = sFilter.Replace("#FIELDDATUM#", "tblDaten.Datum")
-                Case BaseClasses.clsBeobachtungenList.eFilterModus.eFM_DatumAnlage
+                Case BaseClasses.clsBeobachtungenList.eFilterModus.Datum_Erstellung
                     sFilter = sFilter.Replace("#FIELDDATUM#", "tblDaten.Date_Create")
-                Case BaseClasses.clsBeobachtungenList.eFilterModus.eFM_DatumInsert
+                Case BaseClasses.clsBeobachtungenList.eFilterModus.Datum_Insert
                     sFilter = sFilter.Replace("#FIELDDATUM#", "tblDaten.Date_Insert")
             End Select
 
@@ -105,14 +105,14 @@ Public Class frmAssiQueryDatumsbereich
 
         With cboFilterField
             .Clear()
-            .AddItem(BaseClasses.clsBeobachtungenList.eFilterModus.eFM_DatumErstellung, "Datum")
-            .AddItem(BaseClasses.clsBeobachtungenList.eFilterModus.eFM_DatumAnlage, "Erstellungsdatum")
-            .AddItem(BaseClasses.clsBeobachtungenList.eFilterModus.eFM_DatumInsert, "Einfügedatum")
-            .AddItem(BaseClasses.clsBeobachtungenList.eFilterModus.eFM_DatumAenderung, "Änderungsdatum")
+            .AddItem(BaseClasses.clsBeobachtungenList.eFilterModus.Datum_Beobachtung, "Datum")
+            .AddItem(BaseClasses.clsBeobachtungenList.eFilterModus.Datum_Erstellung, "Erstellungsdatum")
+            .AddItem(BaseClasses.clsBeobachtungenList.eFilterModus.Datum_Insert, "Einfügedatum")
+            .AddItem(BaseClasses.clsBeobachtungenList.eFilterModus.Datum_Aenderung, "Änderungsdatum")
         End With
         ' The mode is stored as its integer value in text. The default is eFM_DatumErstellung, so
         ' the first use shows "Datum".
-        cboFilterField.Value = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "FilterModus", CStr(CInt(BaseClasses.clsBeobachtungenList.eFilterModus.eFM_DatumErstellung)))
+        cboFilterField.Value = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "FilterModus", CStr(CInt(BaseClasses.clsBeobachtungenList.eFilterModus.Datum_Beobachtung)))
 
         sTempVal = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "DatumStart", "")
         ' IsDate rejects the empty string saved for a missing date and any unreadable value,

@@ -68,10 +68,10 @@ Partial Public Class ctlFundpunktanzeige
         With cboColorTKGitter
             .Clear()
             .Bildsammlung = imgFarben
-            .AddItem(CInt(eFundpunkte.clrMittelGrau), "Grau", Farbindex(eFundpunkte.clrMittelGrau))
-            .AddItem(CInt(eFundpunkte.clrSchwarz), "Schwarz", Farbindex(eFundpunkte.clrSchwarz))
-            .AddItem(CInt(eFundpunkte.clrHellblau), "Hellblau", Farbindex(eFundpunkte.clrHellblau))
-            .Value = CStr(CInt(eFundpunkte.clrMittelGrau))
+            .AddItem(CInt(eFundpunkte.C_Dark_Grey), "Grau", Farbindex(eFundpunkte.C_Dark_Grey))
+            .AddItem(CInt(eFundpunkte.J_Black), "Schwarz", Farbindex(eFundpunkte.J_Black))
+            .AddItem(CInt(eFundpunkte.B_Light_Blue), "Hellblau", Farbindex(eFundpunkte.B_Light_Blue))
+            .Value = CStr(CInt(eFundpunkte.C_Dark_Grey))
         End With
         With cboLineSize
             .Clear()
@@ -86,8 +86,8 @@ Partial Public Class ctlFundpunktanzeige
         With cboColorDiagramm
             .Clear()
             .Bildsammlung = imgFarben
-            .AddItem(CInt(eFundpunkte.clrSchwarz), "Schwarz", Farbindex(eFundpunkte.clrSchwarz))
-            .AddItem(CInt(eFundpunkte.clrBlau), "Blau", Farbindex(eFundpunkte.clrBlau))
+            .AddItem(CInt(eFundpunkte.J_Black), "Schwarz", Farbindex(eFundpunkte.J_Black))
+            .AddItem(CInt(eFundpunkte.A_Dark_Blue), "Blau", Farbindex(eFundpunkte.A_Dark_Blue))
             .Value = CStr(1)
         End With
 
@@ -179,18 +179,18 @@ Partial Public Class ctlFundpunktanzeige
         With ctl
             .Clear()
             .Bildsammlung = imgFarben
-            .AddItem(CInt(eFundpunkte.clrHellblau), "Hellblau", Farbindex(eFundpunkte.clrHellblau))
-            .AddItem(CInt(eFundpunkte.clrBlau), "Blau", Farbindex(eFundpunkte.clrBlau))
-            .AddItem(CInt(eFundpunkte.clrHellrot), "Hellrot", Farbindex(eFundpunkte.clrHellrot))
-            .AddItem(CInt(eFundpunkte.clrRot), "Rot", Farbindex(eFundpunkte.clrRot))
-            .AddItem(CInt(eFundpunkte.clrViolett), "Violett", Farbindex(eFundpunkte.clrViolett))
-            .AddItem(CInt(eFundpunkte.clrOrange), "Orange", Farbindex(eFundpunkte.clrOrange))
-            .AddItem(CInt(eFundpunkte.clrGruen), "Grün", Farbindex(eFundpunkte.clrGruen))
-            .AddItem(CInt(eFundpunkte.clrSaechsischGruen), "Sachsen-Grün", Farbindex(eFundpunkte.clrSaechsischGruen))
-            .AddItem(CInt(eFundpunkte.clrHellGrau), "Hellgrau", Farbindex(eFundpunkte.clrHellGrau))
-            .AddItem(CInt(eFundpunkte.clrMittelGrau), "Grau", Farbindex(eFundpunkte.clrMittelGrau))
-            .AddItem(CInt(eFundpunkte.clrSchwarz), "Schwarz", Farbindex(eFundpunkte.clrSchwarz))
-            .Value = CStr(CInt(eFundpunkte.clrBlau))
+            .AddItem(CInt(eFundpunkte.B_Light_Blue), "Hellblau", Farbindex(eFundpunkte.B_Light_Blue))
+            .AddItem(CInt(eFundpunkte.A_Dark_Blue), "Blau", Farbindex(eFundpunkte.A_Dark_Blue))
+            .AddItem(CInt(eFundpunkte.H_Light_Red), "Hellrot", Farbindex(eFundpunkte.H_Light_Red))
+            .AddItem(CInt(eFundpunkte.G_Dark_Red), "Rot", Farbindex(eFundpunkte.G_Dark_Red))
+            .AddItem(CInt(eFundpunkte.K_Dark_Violett), "Violett", Farbindex(eFundpunkte.K_Dark_Violett))
+            .AddItem(CInt(eFundpunkte.F_Dark_Orange), "Orange", Farbindex(eFundpunkte.F_Dark_Orange))
+            .AddItem(CInt(eFundpunkte.E_Dark_Green), "Grün", Farbindex(eFundpunkte.E_Dark_Green))
+            .AddItem(CInt(eFundpunkte.I_Sachsen_Green), "Sachsen-Grün", Farbindex(eFundpunkte.I_Sachsen_Green))
+            .AddItem(CInt(eFundpunkte.D_Light_Grey), "Hellgrau", Farbindex(eFundpunkte.D_Light_Grey))
+            .AddItem(CInt(eFundpunkte.C_Dark_Grey), "Grau", Farbindex(eFundpunkte.C_Dark_Grey))
+            .AddItem(CInt(eFundpunkte.J_Black), "Schwarz", Farbindex(eFundpunkte.J_Black))
+            .Value = CStr(CInt(eFundpunkte.A_Dark_Blue))
         End With
     End Sub
 

@@ -103,7 +103,7 @@ Namespace DevEx
             DatenbankVerzeichnis = Me.DatenbankVerzeichnis(Fehler)
 
             If DatenbankVerzeichnis = "" Then
-                clsTaskDialog.ZeigeMeldung(, "Keine Verbindung zum Datenbankserver", "Die Verbindung zum Datenbankserver ist fehlgeschlagen. " &
+                clsTaskDialog.ZeigeMeldung(Nothing, "Keine Verbindung zum Datenbankserver", "Die Verbindung zum Datenbankserver ist fehlgeschlagen. " &
                                            "Eine neue Datenbank kann nicht angelegt werden." & vbNewLine & vbNewLine &
                                            Fehler, "MultiBaseCS", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 DialogResult = DialogResult.Cancel
@@ -133,7 +133,7 @@ Namespace DevEx
                 ' The minimum of 3 is checked on the trimmed name before spaces are replaced.
                 ' Replacing spaces does not change the length.
                 If Projektname.Length < 3 Then
-                    clsTaskDialog.ZeigeMeldung(, "Projektname zu kurz", "Bitte geben Sie einen gültigen Projektnamen (mind. 3 Zeichen) für die neue Datenbank ein.",
+                    clsTaskDialog.ZeigeMeldung(Nothing, "Projektname zu kurz", "Bitte geben Sie einen gültigen Projektnamen (mind. 3 Zeichen) für die neue Datenbank ein.",
                                                "MultiBaseCS", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Exit Sub
                 Else
@@ -143,21 +143,21 @@ Namespace DevEx
                     Projektname = Projektname.Replace(" ", "_")
                     Dim NamePruefung As Match = Regex.Match(Projektname, "^[A-Z0-9_]+$", RegexOptions.IgnoreCase)
                     If Not NamePruefung.Success Then
-                        clsTaskDialog.ZeigeMeldung(, "Sonderzeichen im Projektnamen", "Bitte verwenden Sie für den Projektnamen keine Sonderzeichen.",
+                        clsTaskDialog.ZeigeMeldung(Nothing, "Sonderzeichen im Projektnamen", "Bitte verwenden Sie für den Projektnamen keine Sonderzeichen.",
                                                "MultiBaseCS", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                         Exit Sub
                     Else
                         ' The upper limit is checked only here. RefreshData does not check it, so
                         ' the preview can show a name that is then rejected.
                         If Projektname.Length > cMaxProjektnamenlaenge Then
-                            clsTaskDialog.ZeigeMeldung(, "Projektname zu lang", "Der Projektname darf höchstens " & cMaxProjektnamenlaenge & " Zeichen lang sein.",
+                            clsTaskDialog.ZeigeMeldung(Nothing, "Projektname zu lang", "Der Projektname darf höchstens " & cMaxProjektnamenlaenge & " Zeichen lang sein.",
                                                    "MultiBaseCS", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                             Exit Sub
                         End If
                     End If
                 End If
             Else
-                clsTaskDialog.ZeigeMeldung(, "Kein Projektname angegeben", "Bitte geben Sie einen Projektnamen für die neue Datenbank ein.",
+                clsTaskDialog.ZeigeMeldung(Nothing, "Kein Projektname angegeben", "Bitte geben Sie einen Projektnamen für die neue Datenbank ein.",
                                                "MultiBaseCS", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Exit Sub
             End If
@@ -180,14 +180,14 @@ Namespace DevEx
                 If DatenbankVerzeichnis = "" Then
                     UseWaitCursor = False
                     Me.Cursor = Cursors.Default
-                    clsTaskDialog.ZeigeMeldung(, "Datenbankverzeichnis nicht ermittelt", "Das Datenbankverzeichnis konnte nicht ermittelt werden." & vbNewLine & vbNewLine &
+                    clsTaskDialog.ZeigeMeldung(Nothing, "Datenbankverzeichnis nicht ermittelt", "Das Datenbankverzeichnis konnte nicht ermittelt werden." & vbNewLine & vbNewLine &
                                                Fehler, "MultiBaseCS", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Exit Sub
                 Else
                     If Not Directory.Exists(DatenbankVerzeichnis) Then
                         UseWaitCursor = False
                         Me.Cursor = Cursors.Default
-                        clsTaskDialog.ZeigeMeldung(, "Datenbankverzeichnis nicht gefunden", "Das Datenbankverzeichnis ist nicht vorhanden.",
+                        clsTaskDialog.ZeigeMeldung(Nothing, "Datenbankverzeichnis nicht gefunden", "Das Datenbankverzeichnis ist nicht vorhanden.",
                                                     "MultiBaseCS", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                         Exit Sub
                     End If
@@ -199,7 +199,7 @@ Namespace DevEx
                         If SQL_Server_LocalDB.Databases.Contains(Projektname) Then
                             UseWaitCursor = False
                             Me.Cursor = Cursors.Default
-                            If clsTaskDialog.ZeigeMeldung(, "Datenbank bereits vorhanden", "Die angegebene Datenbank ist bereits vorhanden." & vbNewLine & vbNewLine &
+                            If clsTaskDialog.ZeigeMeldung(Nothing, "Datenbank bereits vorhanden", "Die angegebene Datenbank ist bereits vorhanden." & vbNewLine & vbNewLine &
                                                           "Möchten Sie diese Datenbank trotzdem neu anlegen?",
                                                           "MultiBaseCS", MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then
                                 Exit Sub
@@ -210,7 +210,7 @@ Namespace DevEx
                                     ' files directly.
                                     SQL_Server_LocalDB.Databases(Projektname).Drop()
                                 Catch ex As Exception
-                                    clsTaskDialog.ZeigeMeldung(, "Datenbank nicht vollständig entfernt", "Die bestehende Datenbank konnte nicht vollständig entfernt werden. " &
+                                    clsTaskDialog.ZeigeMeldung(Nothing, "Datenbank nicht vollständig entfernt", "Die bestehende Datenbank konnte nicht vollständig entfernt werden. " &
                                                                "Die Dateien werden nun manuell gelöscht." & vbNewLine & vbNewLine & ex.Message,
                                                                "MultiBaseCS", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                                 End Try
@@ -227,7 +227,7 @@ Namespace DevEx
                                 If File.Exists(DatenbankVerzeichnis & "\" & Projektname & ".mdf") Then
                                     UseWaitCursor = False
                                     Me.Cursor = Cursors.Default
-                                    clsTaskDialog.ZeigeMeldung(, "Datenbankdatei konnte nicht gelöscht werden", "Die Datenbankdatei für diese Datenbank ist bereits vorhanden und konnte nicht gelöscht werden.",
+                                    clsTaskDialog.ZeigeMeldung(Nothing, "Datenbankdatei konnte nicht gelöscht werden", "Die Datenbankdatei für diese Datenbank ist bereits vorhanden und konnte nicht gelöscht werden.",
                                                                     "MultiBaseCS", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                                     Exit Sub
                                 End If
@@ -241,7 +241,7 @@ Namespace DevEx
                             UseWaitCursor = False
                             Me.Cursor = Cursors.Default
 
-                            clsTaskDialog.ZeigeMeldung(, "Datenbank bereits vorhanden", "Die angegebene Datenbank ist bereits vorhanden.",
+                            clsTaskDialog.ZeigeMeldung(Nothing, "Datenbank bereits vorhanden", "Die angegebene Datenbank ist bereits vorhanden.",
                                     "MultiBaseCS", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                             Exit Sub
                         Else
@@ -251,7 +251,7 @@ Namespace DevEx
                             If File.Exists(DatenbankVerzeichnis & "\" & Projektname & ".mdf") Then
                                 UseWaitCursor = False
                                 Me.Cursor = Cursors.Default
-                                clsTaskDialog.ZeigeMeldung(, "Datenbank bereits vorhanden", "Die angegebene Datenbank ist bereits vorhanden.",
+                                clsTaskDialog.ZeigeMeldung(Nothing, "Datenbank bereits vorhanden", "Die angegebene Datenbank ist bereits vorhanden.",
                                         "MultiBaseCS", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                                 Exit Sub
                             End If
@@ -304,7 +304,7 @@ Namespace DevEx
                                 End Function) Then
                     UseWaitCursor = False
                     Me.Cursor = Cursors.Default
-                    clsTaskDialog.ZeigeMeldung(, "Datenbank nicht erzeugt", "Die Datenbank konnte nicht erzeugt werden.",
+                    clsTaskDialog.ZeigeMeldung(Nothing, "Datenbank nicht erzeugt", "Die Datenbank konnte nicht erzeugt werden.",
                                     "MultiBaseCS", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Exit Sub
                 End If
@@ -321,7 +321,7 @@ Namespace DevEx
                                 End Function) Then
                     UseWaitCursor = False
                     Me.Cursor = Cursors.Default
-                    clsTaskDialog.ZeigeMeldung(, "Tabelle »MultiBaseCS« nicht erstellt", "Die Tabelle ""MultiBaseCS"" konnte nicht erstellt werden.",
+                    clsTaskDialog.ZeigeMeldung(Nothing, "Tabelle »MultiBaseCS« nicht erstellt", "Die Tabelle ""MultiBaseCS"" konnte nicht erstellt werden.",
                                     "MultiBaseCS", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Exit Sub
                 End If
@@ -389,7 +389,7 @@ Namespace DevEx
                 End If
                 UseWaitCursor = False
                 Me.Cursor = Cursors.Default
-                clsTaskDialog.ZeigeMeldung(, "Datenbank nicht angelegt", "Die Datenbank konnte nicht angelegt werden." & vbNewLine & vbNewLine &
+                clsTaskDialog.ZeigeMeldung(Nothing, "Datenbank nicht angelegt", "Die Datenbank konnte nicht angelegt werden." & vbNewLine & vbNewLine &
                                        ex.Message, "MultiBaseCS", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Finally
                 UseWaitCursor = False
@@ -402,7 +402,7 @@ Namespace DevEx
                 Me.Close()
 
                 ' Projektname already carries the "MultiBaseCS_" prefix here.
-                clsGlobalFunctions.ShowTaskDialog(Me, "MultiBaseCS", "MultiBaseCS-Datenbank erfolgreich angelegt", TaskDialogIcon.Information,
+                NORNERIO.Standard.Components.clsGlobalFunctions.ShowTaskDialog(Me, "MultiBaseCS", "MultiBaseCS-Datenbank erfolgreich angelegt", TaskDialogIcon.Information,
                                      "Die neue MultiBaseCS-Datenbank [" & Projektname & "] wurde erfolgreich angelegt. ", TaskDialogCommonButtons.Ok, "", 210,
                                      "Sie können sich nun mit dieser MultiBaseCS-Datenbank verbinden.", TaskDialogIcon.Warning)
             End If

@@ -108,7 +108,7 @@ Public Class frmEditLizenz
                 ' Fields are cleared in both branches so values from an earlier use of the dialog
                 ' do not carry over.
                 ClearData()
-                BearbeitungTitelSetzen(Root, "Lizenz", "Neue Lizenz", False, clsGlobalFunctions.GetBundeslandName(_Lizenz.ID_Bundesland))
+                BearbeitungTitelSetzen(Root, "Lizenz", "Neue Lizenz", False, NORNERIO.Standard.Components.clsGlobalFunctions.GetBundeslandName(_Lizenz.ID_Bundesland))
                 txtGUIDLizenz.Value = _Lizenz.GUID_BeobachterLizenz
             End If
 

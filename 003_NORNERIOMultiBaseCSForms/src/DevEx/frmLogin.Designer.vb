@@ -247,8 +247,8 @@ Partial Class frmLogin
     Friend WithEvents lcMain As DevExpress.XtraLayout.LayoutControl
     Friend WithEvents rgAuth As DevExpress.XtraEditors.RadioGroup
     Friend WithEvents pnlUserName As DevExpress.XtraEditors.PanelControl
-    Friend WithEvents cboUserName As EingabeComboListBox
-    Friend WithEvents txtUserName As EingabeText
+    Friend WithEvents cboUserName As NORNERIO.Standard.Controls.DevEx.EingabeComboListBox
+    Friend WithEvents txtUserName As NORNERIO.Standard.Controls.DevEx.EingabeText
     Friend WithEvents txtPassword As EingabePassword
     Friend WithEvents Root As DevExpress.XtraLayout.LayoutControlGroup
     Friend WithEvents LayoutItem_Auth As DevExpress.XtraLayout.LayoutControlItem

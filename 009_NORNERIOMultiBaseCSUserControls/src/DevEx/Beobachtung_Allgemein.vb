@@ -194,34 +194,34 @@ Public Class Beobachtung_Allgemein
       ' this box last stored its Ticks. Otherwise the table is kept and only ClearValues runs on
       ' it. Beobachter and Bestimmer keep separate Ticks for the same dataset, so each box
       ' refreshes on its own.
-      If txtBeobachter.DataTable Is Nothing = True Or _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.Personen, txtBeobachter.Ticks) = True Then
+      If txtBeobachter.DataTable Is Nothing = True Or _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.Beobachter, txtBeobachter.Ticks) = True Then
 
         oSuchfelder.Clear()
-        oSuchfelder.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Personen))
+        oSuchfelder.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter))
 
         With txtBeobachter
           .Type = FilterTextBox.eType.DropDown
           .OwnerForm = Me.ParentForm
-          .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Personen, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Personen), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Personen), oSuchfelder)
+          .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Beobachter, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter), oSuchfelder)
         End With
 
       Else
         With txtBeobachter
-          _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Personen)
+          _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beobachter)
         End With
       End If
       ' When ContainsValue does not find sValue, it is passed to AddValue. This step must come
       ' before the Value assignment below.
-      If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBeobachter.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Personen, sValue) = False Then
+      If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBeobachter.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beobachter, sValue) = False Then
         With txtBeobachter
-          _App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Personen, sValue)
+          _App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beobachter, sValue)
         End With
       End If
       If txtBeobachter.MustRefresh Then txtBeobachter.Refresh()
       txtBeobachter.Value = sValue
       ' Ticks are stored only after the table and value are in place. IsUpdated compares against
       ' them on the next call.
-      txtBeobachter.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(clsComboBoxDatasets.eComboDatasetTyp.Personen)
+      txtBeobachter.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(clsComboBoxDatasets.eComboDatasetTyp.Beobachter)
 
     End If
 
@@ -231,30 +231,30 @@ Public Class Beobachtung_Allgemein
         sValue = Standard.Components.clsGlobalFunctions.FormatGUID_Std(Guid.Empty.ToString)
       End If
 
-      If txtBestimmer.DataTable Is Nothing = True Or _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.Personen, txtBestimmer.Ticks) = True Then
+      If txtBestimmer.DataTable Is Nothing = True Or _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.Beobachter, txtBestimmer.Ticks) = True Then
 
         oSuchfelder.Clear()
-        oSuchfelder.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Personen))
+        oSuchfelder.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter))
 
         With txtBestimmer
           .Type = FilterTextBox.eType.DropDown
           .OwnerForm = Me.ParentForm
-          .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Personen, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Personen), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Personen), oSuchfelder)
+          .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Beobachter, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter), oSuchfelder)
         End With
 
       Else
         With txtBestimmer
-          _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Personen)
+          _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beobachter)
         End With
       End If
-      If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBestimmer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Personen, sValue) = False Then
+      If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBestimmer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beobachter, sValue) = False Then
         With txtBestimmer
-          _App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Personen, sValue)
+          _App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beobachter, sValue)
         End With
       End If
       If txtBestimmer.MustRefresh Then txtBestimmer.Refresh()
       txtBestimmer.Value = sValue
-      txtBestimmer.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(clsComboBoxDatasets.eComboDatasetTyp.Personen)
+      txtBestimmer.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(clsComboBoxDatasets.eComboDatasetTyp.Beobachter)
 
     End If
 
@@ -266,25 +266,25 @@ Public Class Beobachtung_Allgemein
 
       ' The accuracy, Herausgabe and Verwendung lists are rebuilt when the box has no table or the
       ' dataset is not in the cache. No Ticks are kept for them.
-      If txtDatumsgenauigkeit.DataTable Is Nothing = True Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.ComboGenauigkeitDatum) = False Then
+      If txtDatumsgenauigkeit.DataTable Is Nothing = True Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitDatum) = False Then
 
         oSuchfelder.Clear()
-        oSuchfelder.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.ComboGenauigkeitDatum))
+        oSuchfelder.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitDatum))
 
         With txtDatumsgenauigkeit
           .Type = FilterTextBox.eType.DropDown
           .OwnerForm = Me.ParentForm
-          .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.ComboGenauigkeitDatum, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.ComboGenauigkeitDatum), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.ComboGenauigkeitDatum), oSuchfelder)
+          .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitDatum, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitDatum), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitDatum), oSuchfelder)
         End With
 
       Else
         With txtDatumsgenauigkeit
-          _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.ComboGenauigkeitDatum)
+          _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitDatum)
         End With
       End If
-      If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtDatumsgenauigkeit.DataTable, clsComboBoxDatasets.eComboDatasetTyp.ComboGenauigkeitDatum, sValue) = False Then
+      If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtDatumsgenauigkeit.DataTable, clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitDatum, sValue) = False Then
         With txtDatumsgenauigkeit
-          _App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.ComboGenauigkeitDatum, sValue)
+          _App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitDatum, sValue)
         End With
       End If
       If txtDatumsgenauigkeit.MustRefresh Then txtDatumsgenauigkeit.Refresh()
@@ -298,30 +298,30 @@ Public Class Beobachtung_Allgemein
         sValue = Standard.Components.clsGlobalFunctions.FormatGUID_Std(Guid.Empty.ToString)
       End If
 
-      If txtSammlung.DataTable Is Nothing = True Or _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.Sammlungen, txtSammlung.Ticks) = True Then
+      If txtSammlung.DataTable Is Nothing = True Or _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.Sammlung, txtSammlung.Ticks) = True Then
 
         oSuchfelder.Clear()
-        oSuchfelder.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Sammlungen))
+        oSuchfelder.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Sammlung))
 
         With txtSammlung
           .Type = FilterTextBox.eType.DropDown
           .OwnerForm = Me.ParentForm
-          .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Sammlungen, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Sammlungen), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Sammlungen), oSuchfelder)
+          .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Sammlung, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Sammlung), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Sammlung), oSuchfelder)
         End With
 
       Else
         With txtSammlung
-          _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Sammlungen)
+          _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Sammlung)
         End With
       End If
-      If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtSammlung.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Sammlungen, sValue) = False Then
+      If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtSammlung.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Sammlung, sValue) = False Then
         With txtSammlung
-          _App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Sammlungen, sValue)
+          _App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Sammlung, sValue)
         End With
       End If
       If txtSammlung.MustRefresh Then txtSammlung.Refresh()
       txtSammlung.Value = sValue
-      txtSammlung.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(clsComboBoxDatasets.eComboDatasetTyp.Sammlungen)
+      txtSammlung.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(clsComboBoxDatasets.eComboDatasetTyp.Sammlung)
 
     End If
 
@@ -332,13 +332,13 @@ Public Class Beobachtung_Allgemein
       ' another user. Own and new records get the unfiltered list. In Filtered mode the filter
       ' applies whenever the user has filter items. Any other mode stays unfiltered.
       Select Case _App.User.Herkunft_Mode
-        Case clsEnums.eModeHerkunft.MeineDaten_und_Admin
+        Case clsEnums.eModeHerkunft.ExpandRights
           If _IsNeueBeobachtung = False Then
             If Standard.Components.clsGlobalFunctions.GUID_Equal(_Beobachtung.GUID_User, _App.User.GUID_User) = False Then
               sFilterHerkunft = _App.User.Herkunft_GUID_Herkunft_ComboxDataset_Filter
             End If
           End If
-        Case clsEnums.eModeHerkunft.Filtered
+        Case clsEnums.eModeHerkunft.ReduceRights
           If _App.User.Herkunft_HasItems Then
             sFilterHerkunft = _App.User.Herkunft_GUID_Herkunft_ComboxDataset_Filter
           End If
@@ -387,30 +387,30 @@ Public Class Beobachtung_Allgemein
     ' Quelle uses Type Text and gets no empty-GUID substitute, so empty input stays empty.
     If Control Is txtQuelle Then
 
-      If txtQuelle.DataTable Is Nothing = True Or _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.Quellen, txtQuelle.Ticks) = True Then
+      If txtQuelle.DataTable Is Nothing = True Or _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.Quelle, txtQuelle.Ticks) = True Then
 
         oSuchfelder.Clear()
-        oSuchfelder.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Quellen))
+        oSuchfelder.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Quelle))
 
         With txtQuelle
           .Type = FilterTextBox.eType.DropDown
           .OwnerForm = Me.ParentForm
-          .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Quellen, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Quellen), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Quellen), oSuchfelder)
+          .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Quelle, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Quelle), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Quelle), oSuchfelder)
         End With
 
       Else
         With txtQuelle
-          _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Quellen)
+          _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Quelle)
         End With
       End If
-      If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtQuelle.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Quellen, sValue) = False Then
+      If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtQuelle.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Quelle, sValue) = False Then
         With txtQuelle
-          _App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Quellen, sValue)
+          _App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Quelle, sValue)
         End With
       End If
       If txtQuelle.MustRefresh Then txtQuelle.Refresh()
       txtQuelle.Value = sValue
-      txtQuelle.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(clsComboBoxDatasets.eComboDatasetTyp.Quellen)
+      txtQuelle.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(clsComboBoxDatasets.eComboDatasetTyp.Quelle)
 
     End If
 
@@ -421,12 +421,12 @@ Public Class Beobachtung_Allgemein
       If txtSyncronisation.DataTable Is Nothing Then
 
         oSuchfelder.Clear()
-        oSuchfelder.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.ComboSyncronisation))
+        oSuchfelder.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Synchronisation))
 
         With txtSyncronisation
           .Type = FilterTextBox.eType.DropDown
           .OwnerForm = Me.ParentForm
-          .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.ComboSyncronisation, False, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.ComboSyncronisation), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.ComboSyncronisation), oSuchfelder)
+          .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Synchronisation, False, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Synchronisation), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Synchronisation), oSuchfelder)
         End With
       End If
       If txtSyncronisation.MustRefresh Then txtSyncronisation.Refresh()
@@ -436,25 +436,25 @@ Public Class Beobachtung_Allgemein
 
     If Control Is txtHerausgabe Then
 
-      If txtHerausgabe.DataTable Is Nothing = True Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Genauigkeit) = False Then
+      If txtHerausgabe.DataTable Is Nothing = True Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Herausgabe) = False Then
 
         oSuchfelder.Clear()
-        oSuchfelder.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Genauigkeit))
+        oSuchfelder.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Herausgabe))
 
         With txtHerausgabe
           .Type = FilterTextBox.eType.DropDown
           .OwnerForm = Me.ParentForm
-          .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Genauigkeit, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Genauigkeit), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Genauigkeit), oSuchfelder)
+          .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Herausgabe, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Herausgabe), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Herausgabe), oSuchfelder)
         End With
 
       Else
         With txtHerausgabe
-          _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Genauigkeit)
+          _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Herausgabe)
         End With
       End If
-      If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtHerausgabe.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Genauigkeit, sValue) = False Then
+      If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtHerausgabe.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Herausgabe, sValue) = False Then
         With txtHerausgabe
-          _App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Genauigkeit, sValue)
+          _App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Herausgabe, sValue)
         End With
       End If
       If txtHerausgabe.MustRefresh Then txtHerausgabe.Refresh()
@@ -1273,7 +1273,7 @@ Public Class Beobachtung_Allgemein
       _cmdGotoGroup.Visible = (_Beobachtung.GUID_Group.Trim <> "")
       If _Beobachtung.ID_AddIn > 0 Then
         _cmdGotoAddIn.Visible = True
-        _cmdGotoAddIn.ToolTip = "Zur Erweiterung " & clsEnums.GetEnumDescription(_Beobachtung.ID_AddIn) & " wechseln"
+        _cmdGotoAddIn.ToolTip = "Zur Erweiterung " & clsEnums.GetEnumDescription(CType(_Beobachtung.ID_AddIn, clsEnums.eAddInType)) & " wechseln"
       Else
         _cmdGotoAddIn.Visible = False
       End If
@@ -1303,7 +1303,7 @@ Public Class Beobachtung_Allgemein
 
     ' Both the app-wide lock permission and the user's bookmark right are needed. And evaluates
     ' both sides.
-    Return (_App.UserRights.AllowLockItems And _App.User.HasRights(BaseClasses.clsEnums.eUserRights.LesezeichenMarkierungen, "", "", ""))
+    Return (_App.UserRights.AllowLockItems And _App.User.HasRights(BaseClasses.clsEnums.eUserRights.eEditLockStatus, "", "", ""))
 
   End Function
 

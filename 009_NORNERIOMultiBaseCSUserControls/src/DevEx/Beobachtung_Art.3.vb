@@ -78,7 +78,7 @@ Namespace DevEx
                     ' only entry of the except list.
                     sExceptCaptions.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Nachweistyp))
                     With txtNachweistyp
-                        .Type = FilterTextBox.eType.DropDown
+                        .Type = FilterTextBoxStyle.eType.DropDown
                         .OwnerForm = ParentForm
                         .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Nachweistyp, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Nachweistyp), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Nachweistyp), sExceptCaptions)
                     End With
@@ -106,7 +106,7 @@ Namespace DevEx
 
                 ' Links the field to its reference table via SetDescriptionRefListItems. The unit,
                 ' quality, substrate, coverage and roost fields do the same with their own tables.
-                SetDescriptionRefListItems(txtNachweistyp, clsTables.eTables.ref_Nachweistyp)
+                SetDescriptionRefListItems(txtNachweistyp, clsTables.eTables.tblNachweistyp)
             End If
 
             If Control Is txtAlter Then
@@ -122,7 +122,7 @@ Namespace DevEx
                     sExceptCaptions.Clear()
                     sExceptCaptions.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Alter))
                     With txtAlter
-                        .Type = FilterTextBox.eType.DropDown
+                        .Type = FilterTextBoxStyle.eType.DropDown
                         .OwnerForm = ParentForm
                         ' Unlike the other category lists, StdDataTable receives ID_AddIn here as
                         ' well, which matches the combined key in Tag.
@@ -144,7 +144,7 @@ Namespace DevEx
                     .Value = sValue
                 End With
 
-                SetDescriptionRefListItems(txtAlter, clsTables.eTables.ref_Alter)
+                SetDescriptionRefListItems(txtAlter, clsTables.eTables.tblAlter)
             End If
 
             If Control Is txtVerhalten Then
@@ -163,7 +163,7 @@ Namespace DevEx
                     sExceptCaptions.Clear()
                     sExceptCaptions.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Verhalten))
                     With txtVerhalten
-                        .Type = FilterTextBox.eType.DropDown
+                        .Type = FilterTextBoxStyle.eType.DropDown
                         .OwnerForm = ParentForm
                         .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Verhalten, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Verhalten), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Verhalten), sExceptCaptions)
                     End With
@@ -181,7 +181,7 @@ Namespace DevEx
                     .Value = sValue
                 End With
 
-                SetDescriptionRefListItems(txtVerhalten, clsTables.eTables.ref_Verhalten)
+                SetDescriptionRefListItems(txtVerhalten, clsTables.eTables.tblVerhalten)
             End If
 
             If Control Is txtQualitaet Then
@@ -189,20 +189,20 @@ Namespace DevEx
                 ' it is missing or the dataset is not cached, even though StdDataTable filters it
                 ' by category. The substrate, substrate state, coverage, host tree and roost
                 ' fields follow the same pattern.
-                If txtQualitaet.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Nachweisqualitaet) Then
+                If txtQualitaet.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Qualitaet) Then
                     sExceptCaptions.Clear()
-                    sExceptCaptions.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Nachweisqualitaet))
+                    sExceptCaptions.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Qualitaet))
                     With txtQualitaet
-                        .Type = FilterTextBox.eType.DropDown
+                        .Type = FilterTextBoxStyle.eType.DropDown
                         .OwnerForm = ParentForm
-                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Nachweisqualitaet, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Nachweisqualitaet), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Nachweisqualitaet), sExceptCaptions)
+                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Qualitaet, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Qualitaet), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Qualitaet), sExceptCaptions)
                     End With
                 Else
-                    _App.NetObjects.ComboBoxDatasets.ClearValues(txtQualitaet.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Nachweisqualitaet)
+                    _App.NetObjects.ComboBoxDatasets.ClearValues(txtQualitaet.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Qualitaet)
                 End If
 
-                If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtQualitaet.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Nachweisqualitaet, sValue) Then
-                    _App.NetObjects.ComboBoxDatasets.AddValue(txtQualitaet.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Nachweisqualitaet, sValue)
+                If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtQualitaet.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Qualitaet, sValue) Then
+                    _App.NetObjects.ComboBoxDatasets.AddValue(txtQualitaet.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Qualitaet, sValue)
                 End If
 
                 With txtQualitaet
@@ -210,7 +210,7 @@ Namespace DevEx
                     .Value = sValue
                 End With
 
-                SetDescriptionRefListItems(txtQualitaet, clsTables.eTables.ref_Nachweisqualitaet)
+                SetDescriptionRefListItems(txtQualitaet, clsTables.eTables.tblQualitaet)
             End If
 
             If Control Is txtReproduktion Then
@@ -223,7 +223,7 @@ Namespace DevEx
                     sExceptCaptions.Clear()
                     sExceptCaptions.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Reproduktion))
                     With txtReproduktion
-                        .Type = FilterTextBox.eType.DropDown
+                        .Type = FilterTextBoxStyle.eType.DropDown
                         .OwnerForm = ParentForm
                         .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Reproduktion, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Reproduktion), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Reproduktion), sExceptCaptions)
                     End With
@@ -241,7 +241,7 @@ Namespace DevEx
                     .Value = sValue
                 End With
 
-                SetDescriptionRefListItems(txtReproduktion, clsTables.eTables.ref_Reproduktion)
+                SetDescriptionRefListItems(txtReproduktion, clsTables.eTables.tblReproduktion)
             End If
 
             If Control Is txtSubstrat Then
@@ -249,7 +249,7 @@ Namespace DevEx
                     sExceptCaptions.Clear()
                     sExceptCaptions.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Substrat))
                     With txtSubstrat
-                        .Type = FilterTextBox.eType.DropDown
+                        .Type = FilterTextBoxStyle.eType.DropDown
                         .OwnerForm = ParentForm
                         .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Substrat, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Substrat), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Substrat), sExceptCaptions)
                     End With
@@ -266,7 +266,7 @@ Namespace DevEx
                     .Value = sValue
                 End With
 
-                SetDescriptionRefListItems(txtSubstrat, clsTables.eTables.ref_Substrat)
+                SetDescriptionRefListItems(txtSubstrat, clsTables.eTables.tblSubstrat)
             End If
 
             If Control Is txtSubstratzustand Then
@@ -274,7 +274,7 @@ Namespace DevEx
                     sExceptCaptions.Clear()
                     sExceptCaptions.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Substratzustand))
                     With txtSubstratzustand
-                        .Type = FilterTextBox.eType.DropDown
+                        .Type = FilterTextBoxStyle.eType.DropDown
                         .OwnerForm = ParentForm
                         .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Substratzustand, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Substratzustand), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Substratzustand), sExceptCaptions)
                     End With
@@ -291,7 +291,7 @@ Namespace DevEx
                     .Value = sValue
                 End With
 
-                SetDescriptionRefListItems(txtSubstratzustand, clsTables.eTables.ref_Substratzustand)
+                SetDescriptionRefListItems(txtSubstratzustand, clsTables.eTables.tblSubstratzustand)
             End If
 
             If Control Is txtDeckungsgrad Then
@@ -299,7 +299,7 @@ Namespace DevEx
                     sExceptCaptions.Clear()
                     sExceptCaptions.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Deckungsgrad))
                     With txtDeckungsgrad
-                        .Type = FilterTextBox.eType.DropDown
+                        .Type = FilterTextBoxStyle.eType.DropDown
                         .OwnerForm = ParentForm
                         .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Deckungsgrad, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Deckungsgrad), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Deckungsgrad), sExceptCaptions)
                     End With
@@ -316,25 +316,25 @@ Namespace DevEx
                     .Value = sValue
                 End With
 
-                SetDescriptionRefListItems(txtDeckungsgrad, clsTables.eTables.ref_AU_Deckung)
+                SetDescriptionRefListItems(txtDeckungsgrad, clsTables.eTables.tblDeckungsgrad)
             End If
 
             If Control Is txtTraegerbaum Then
-                If txtTraegerbaum.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Traegerbaum) Then
+                If txtTraegerbaum.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Traegerbaeume) Then
                     sExceptCaptions.Clear()
-                    sExceptCaptions.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Traegerbaum))
+                    sExceptCaptions.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Traegerbaeume))
                     With txtTraegerbaum
 
-                        .Type = FilterTextBox.eType.DropDown
+                        .Type = FilterTextBoxStyle.eType.DropDown
                         .OwnerForm = ParentForm
-                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Traegerbaum, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Traegerbaum), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Traegerbaum), sExceptCaptions)
+                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Traegerbaeume, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Traegerbaeume), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Traegerbaeume), sExceptCaptions)
                     End With
                 Else
-                    _App.NetObjects.ComboBoxDatasets.ClearValues(txtTraegerbaum.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Traegerbaum)
+                    _App.NetObjects.ComboBoxDatasets.ClearValues(txtTraegerbaum.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Traegerbaeume)
                 End If
 
-                If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtTraegerbaum.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Traegerbaum, sValue) Then
-                    _App.NetObjects.ComboBoxDatasets.AddValue(txtTraegerbaum.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Traegerbaum, sValue)
+                If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtTraegerbaum.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Traegerbaeume, sValue) Then
+                    _App.NetObjects.ComboBoxDatasets.AddValue(txtTraegerbaum.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Traegerbaeume, sValue)
                 End If
 
                 With txtTraegerbaum
@@ -344,21 +344,21 @@ Namespace DevEx
             End If
 
             If Control Is txtQuartier Then
-                If txtQuartier.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Quartier) Then
+                If txtQuartier.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Quartiertyp) Then
                     sExceptCaptions.Clear()
-                    sExceptCaptions.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Quartier))
+                    sExceptCaptions.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Quartiertyp))
                     With txtQuartier
 
-                        .Type = FilterTextBox.eType.DropDown
+                        .Type = FilterTextBoxStyle.eType.DropDown
                         .OwnerForm = ParentForm
-                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Quartier, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Quartier), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Quartier), sExceptCaptions)
+                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Quartiertyp, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Quartiertyp), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Quartiertyp), sExceptCaptions)
                     End With
                 Else
-                    _App.NetObjects.ComboBoxDatasets.ClearValues(txtQuartier.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Quartier)
+                    _App.NetObjects.ComboBoxDatasets.ClearValues(txtQuartier.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Quartiertyp)
                 End If
 
-                If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtQuartier.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Quartier, sValue) Then
-                    _App.NetObjects.ComboBoxDatasets.AddValue(txtQuartier.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Quartier, sValue)
+                If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtQuartier.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Quartiertyp, sValue) Then
+                    _App.NetObjects.ComboBoxDatasets.AddValue(txtQuartier.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Quartiertyp, sValue)
                 End If
 
                 With txtQuartier
@@ -366,32 +366,32 @@ Namespace DevEx
                     .Value = sValue
                 End With
 
-                SetDescriptionRefListItems(txtQuartier, clsTables.eTables.ref_Quartier)
+                SetDescriptionRefListItems(txtQuartier, clsTables.eTables.tblQuartiertyp)
             End If
 
             If Control Is txtGenauigkeitAnzahl Then
-                If Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Genauigkeitsanzahl) Then txtGenauigkeitAnzahl.ClearDataTable()
+                If Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitAnzahl) Then txtGenauigkeitAnzahl.ClearDataTable()
                 ' A blank value is replaced by 256 before any lookup. The integer is stored into
                 ' the String parameter as "256", so that entry is the one added and selected.
                 If sValue.Trim = "" Then sValue = 256
                 ' The replacement must happen before ContainsValue and AddValue, otherwise an
                 ' empty entry would be added to the list.
-                If txtGenauigkeitAnzahl.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Genauigkeitsanzahl) Then
+                If txtGenauigkeitAnzahl.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitAnzahl) Then
                     sExceptCaptions.Clear()
-                    sExceptCaptions.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Genauigkeitsanzahl))
+                    sExceptCaptions.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitAnzahl))
                     With txtGenauigkeitAnzahl
-                        .Type = FilterTextBox.eType.DropDown
+                        .Type = FilterTextBoxStyle.eType.DropDown
                         .OwnerForm = ParentForm
                         ' No category is passed, so every category shares this list. That is why
                         ' the field needs no Tag check.
-                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Genauigkeitsanzahl, True), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Genauigkeitsanzahl), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Genauigkeitsanzahl), sExceptCaptions)
+                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitAnzahl, True), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitAnzahl), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitAnzahl), sExceptCaptions)
                     End With
                 Else
-                    _App.NetObjects.ComboBoxDatasets.ClearValues(txtGenauigkeitAnzahl.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Genauigkeitsanzahl)
+                    _App.NetObjects.ComboBoxDatasets.ClearValues(txtGenauigkeitAnzahl.DataTable, clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitAnzahl)
                 End If
 
-                If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtGenauigkeitAnzahl.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Genauigkeitsanzahl, sValue) Then
-                    _App.NetObjects.ComboBoxDatasets.AddValue(txtGenauigkeitAnzahl.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Genauigkeitsanzahl, sValue)
+                If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtGenauigkeitAnzahl.DataTable, clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitAnzahl, sValue) Then
+                    _App.NetObjects.ComboBoxDatasets.AddValue(txtGenauigkeitAnzahl.DataTable, clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitAnzahl, sValue)
                 End If
 
                 With txtGenauigkeitAnzahl
@@ -412,7 +412,7 @@ Namespace DevEx
                     sExceptCaptions.Clear()
                     sExceptCaptions.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Einheit))
                     With txtEinheit
-                        .Type = FilterTextBox.eType.DropDown
+                        .Type = FilterTextBoxStyle.eType.DropDown
                         .OwnerForm = ParentForm
                         .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Einheit, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Einheit), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Einheit), sExceptCaptions)
                     End With
@@ -432,7 +432,7 @@ Namespace DevEx
                     .Value = sValue
                 End With
 
-                SetDescriptionRefListItems(txtEinheit, clsTables.eTables.ref_Einheit)
+                SetDescriptionRefListItems(txtEinheit, clsTables.eTables.tblEinheiten)
             End If
 
 
@@ -443,7 +443,7 @@ Namespace DevEx
                     sExceptCaptions.Clear()
                     sExceptCaptions.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Nachweissicherheit))
                     With txtNachweissicherheit
-                        .Type = FilterTextBox.eType.DropDown
+                        .Type = FilterTextBoxStyle.eType.DropDown
                         .OwnerForm = ParentForm
                         ' StdDataTable is called without a category, so the certainty entries are
                         ' the same for every observation.

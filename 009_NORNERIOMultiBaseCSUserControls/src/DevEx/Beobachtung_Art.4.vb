@@ -99,7 +99,7 @@ Partial Public Class Beobachtung_Art
                 sb.Append("Anzahl > 0 OR ID_Art IN (" & CStr(9999990 + lowValue) & "," & CStr(10000000 + lowValue) & "," & CStr(10000010 + lowValue) & ")")
             End If
 
-            eDatasetsTyp = clsComboBoxDatasets.eComboDatasetTyp.SpeziellenArtengruppeSpezielleGruppeID_Parent
+            eDatasetsTyp = clsComboBoxDatasets.eComboDatasetTyp.ArtenSpezielleArtengruppe
         Else
             _App.NetObjects.ComboBoxDatasets.ID_Parent = 0
             eDatasetsTyp = _App.NetObjects.ComboBoxDatasets.GetArtenComboDatasetTyp(_Beobachtung.ID_Kategorie)
@@ -115,7 +115,7 @@ Partial Public Class Beobachtung_Art
                 With txtArt
                     .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eDatasetsTyp, True, CInt(_Beobachtung.ID_Kategorie), eAddInType.tblUndef, sb.ToString, ""), sDisplayMember, _App.NetObjects.ComboBoxDatasets.ValueMember(eDatasetsTyp), print)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eDatasetsTyp, True, CInt(_Beobachtung.ID_Kategorie), eAddInType.Unbekannt, sb.ToString, ""), sDisplayMember, _App.NetObjects.ComboBoxDatasets.ValueMember(eDatasetsTyp), print)
                 End With
             Else
                 print.Clear()
@@ -164,19 +164,19 @@ Partial Public Class Beobachtung_Art
                 End If
             End If
 
-            _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.tblDummyArten)
+            _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.DummyArt)
 
             print.Clear()
-            print.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.tblDummyArten))
+            print.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.DummyArt))
             With txtArtExtended
                 ' The placeholder field accepts free text of up to 255 characters, not only list
                 ' entries.
                 .Type = FilterTextBox.eType.DropDown
                 .OwnerForm = Me.ParentForm
                 .MaxLength = 255
-                .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.tblDummyArten, True, CInt(_Beobachtung.ID_Kategorie), eAddInType.tblUndef, "", ""),
-                              _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.tblDummyArten),
-                              _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.tblDummyArten),
+                .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.DummyArt, True, CInt(_Beobachtung.ID_Kategorie), eAddInType.Unbekannt, "", ""),
+                              _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.DummyArt),
+                              _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.DummyArt),
                               print)
 
             End With
@@ -224,7 +224,7 @@ Partial Public Class Beobachtung_Art
                     With txtArtExtended
                         .Type = FilterTextBox.eType.DropDownList
                         .OwnerForm = Me.ParentForm
-                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(_App.NetObjects.ComboBoxDatasets.GetArtenComboDatasetTyp(_Beobachtung.ID_Kategorie), True, CInt(_Beobachtung.ID_Kategorie), eAddInType.tblUndef, "ID_Art < 9999990", ""), sDisplayMember, _App.NetObjects.ComboBoxDatasets.ValueMember(_App.NetObjects.ComboBoxDatasets.GetArtenComboDatasetTyp(_Beobachtung.ID_Kategorie)), print)
+                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(_App.NetObjects.ComboBoxDatasets.GetArtenComboDatasetTyp(_Beobachtung.ID_Kategorie), True, CInt(_Beobachtung.ID_Kategorie), eAddInType.Unbekannt, "ID_Art < 9999990", ""), sDisplayMember, _App.NetObjects.ComboBoxDatasets.ValueMember(_App.NetObjects.ComboBoxDatasets.GetArtenComboDatasetTyp(_Beobachtung.ID_Kategorie)), print)
                     End With
                 Else
                     print.Clear()

@@ -52,7 +52,7 @@ Partial Public Class Beobachtung_Art
         ' Nachweissicherheit is loaded only when shown, with no exception for new sightings.
         If Me.IsShowNachweissicherheit Then Me.CheckCombo(txtNachweissicherheit, _Beobachtung.ID_Nachweissicherheit)
         Select Case ID_Kategorie
-            Case eKategorie.Pflanze, eKategorie.Pilz
+            Case eKategorie.Pflanzen, eKategorie.Pilze
                 fIsSubStrat = Optionen.ViewControlSettings.IsSubstrat
                 ' From here fBeoAlochthonie no longer means "is a bat". It holds the
                 ' Substratzustand setting, and after the next Select the Deckungsgrad setting.
@@ -68,7 +68,7 @@ Partial Public Class Beobachtung_Art
 			Me.CheckCombo(txtSubstratzustand, _Beobachtung.ID_Substratzustand)
 		End If
         Select Case ID_Kategorie
-            Case eKategorie.Pflanze, eKategorie.Pilz
+            Case eKategorie.Pflanzen, eKategorie.Pilze
                 fIsSubStrat = Optionen.ViewControlSettings.IsTraegerbaum
                 fBeoAlochthonie = Optionen.ViewControlSettings.IsDeckungsgrad
             Case Else
@@ -98,7 +98,7 @@ Partial Public Class Beobachtung_Art
         ' boxes are blanked first so a missing count shows empty rather than the previous record's
         ' value.
         Select Case _Beobachtung.ID_Kategorie
-            Case eKategorie.Pflanze, eKategorie.Pilz 'AnzahlBluehend|NichtBluehend
+            Case eKategorie.Pflanzen, eKategorie.Pilze 'AnzahlBluehend|NichtBluehend
                 txtAnzahlMaennlich.Value = ""
                 txtAnzahlWeiblich.Value = ""
                 If _Beobachtung.AnzahlBluehend.HasValue Then
@@ -187,7 +187,7 @@ Partial Public Class Beobachtung_Art
             If txtNachweissicherheit.Visible Then If clsGlobalFunctions.IsNumber(txtNachweissicherheit.Value) Then .ID_Nachweissicherheit = CInt(txtNachweissicherheit.Value)
             If txtEinheit.Visible Then If clsGlobalFunctions.IsNumber(txtEinheit.Value) Then .ID_Einheit = CInt(txtEinheit.Value)
             Select Case _Beobachtung.ID_Kategorie 'AnzahlBluehend|NichtBluehend
-                Case eKategorie.Pflanze, eKategorie.Pilz 'AnzahlBluehend|NichtBluehend
+                Case eKategorie.Pflanzen, eKategorie.Pilze 'AnzahlBluehend|NichtBluehend
                     ' Unlike the ID fields, an empty or non-numeric count is stored as Nothing, so
                     ' clearing the box clears the value in the record.
                     If clsGlobalFunctions.IsNumber(txtAnzahlMaennlich.Value) Then .AnzahlBluehend = CInt(txtAnzahlMaennlich.Value) Else .AnzahlBluehend = Nothing
@@ -287,9 +287,9 @@ Partial Public Class Beobachtung_Art
             Select Case _Beobachtung.ID_Kategorie
                 ' Only birds, amphibians and the bat case below can show the age field. Every
                 ' other category, and a missing record, hides it.
-                Case eKategorie.Vogel, eKategorie.Amphibie
+                Case eKategorie.Voegel, eKategorie.Amphibien_Reptilien
                     fSichtbar = Optionen.ViewControlSettings.IsAlter
-                Case eKategorie.Fledermaus
+                Case eKategorie.Saeugetiere
                     If clsGlobalFunctions.IsNumber(txtArt.Value) Then
 						fID_Art = CInt(txtArt.Value)
 						If NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.IsFledermaus(fID_Art, _App) Then
@@ -330,7 +330,7 @@ Partial Public Class Beobachtung_Art
         Dim fIsSubStrat As Boolean
         Dim fBeoAlochthonie As Boolean
         Select Case ID_Kategorie
-            Case eKategorie.Pflanze, eKategorie.Pilz
+            Case eKategorie.Pflanzen, eKategorie.Pilze
                 fIsSubStrat = Optionen.ViewControlSettings.IsSubstrat
                 fBeoAlochthonie = Optionen.ViewControlSettings.IsSubstratzustand
             Case Else
@@ -342,7 +342,7 @@ Partial Public Class Beobachtung_Art
         SetzeZeile(Me.itemSubstrat, Me.itemSubstratzustand)
 
         Select Case ID_Kategorie
-            Case eKategorie.Pflanze, eKategorie.Pilz
+            Case eKategorie.Pflanzen, eKategorie.Pilze
                 fIsSubStrat = Optionen.ViewControlSettings.IsTraegerbaum
                 fBeoAlochthonie = Optionen.ViewControlSettings.IsDeckungsgrad
             Case Else
@@ -374,7 +374,7 @@ Partial Public Class Beobachtung_Art
         '2. Floristik: blühende|nicht blühende Pflanzen
         If _Beobachtung IsNot Nothing Then
             Select Case _Beobachtung.ID_Kategorie
-                Case eKategorie.Pflanze, eKategorie.Pilz
+                Case eKategorie.Pflanzen, eKategorie.Pilze
                     fSichtbar = Optionen.ViewControlSettings.IsAnzahlBluehend
                     Me.itemAnzahlMaennlich.Text = "Anzahl blühend"
                     Me.itemAnzahlWeiblich.Text = "Anzahl nicht blühend"

@@ -195,7 +195,7 @@ Partial Public Class Beobachtung_Art
 
         ' A blank or non-numeric accuracy counts as Keine_Anzahlangabe, so the range checks run
         ' only when Bereich is explicitly chosen.
-        Dim nGenauigkeitAnzahl As eGenauigkeit_Anzahl = eGenauigkeit_Anzahl.Keine_Anzahlangabe
+        Dim nGenauigkeitAnzahl As eGenauigkeit_Anzahl = eGenauigkeit_Anzahl.Keine_Angaben
         If IsNumber(txtGenauigkeitAnzahl.Value) = True Then
             nGenauigkeitAnzahl = CInt(txtGenauigkeitAnzahl.Value)
         End If

@@ -27,7 +27,7 @@ Partial Class Beobachtung_Fundpunkt
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
         LayoutMain = New LayoutControl()
-        MapViewer = New BaseClasses.MapViewer()
+        MapViewer = New NORNERIO.Standard.GIS.MapViewer()
         OverViewMap = New OverViewMap()
         Root = New LayoutControlGroup()
         itemWebTile = New LayoutControlItem()
@@ -156,7 +156,7 @@ Partial Class Beobachtung_Fundpunkt
 
     Friend WithEvents LayoutMain As LayoutControl
     Friend WithEvents Root As LayoutControlGroup
-    Friend WithEvents MapViewer As BaseClasses.MapViewer
+    Friend WithEvents MapViewer As NORNERIO.Standard.GIS.MapViewer
     Friend WithEvents OverViewMap As OverViewMap
     Friend WithEvents itemWebTile As LayoutControlItem
     Friend WithEvents itemUebersicht As LayoutControlItem

@@ -217,27 +217,27 @@ Public Class Beobachtung_Ort
         If Control Is txtToleranz Then
 
             ' Nachschauen nach den aktuellen Werten
-            If (txtToleranz.DataTable Is Nothing) Or Not (_App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.CtlToleranz)) Then
+            If (txtToleranz.DataTable Is Nothing) Or Not (_App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Toleranz)) Then
                 Compare.Clear()
-                Compare.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.CtlToleranz))
+                Compare.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Toleranz))
                 With txtToleranz
                     .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.CtlToleranz, True, _Beobachtung.ID_Kategorie, 0, "", ""),
-                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.CtlToleranz),
-                                  _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.CtlToleranz),
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Toleranz, True, _Beobachtung.ID_Kategorie, 0, "", ""),
+                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Toleranz),
+                                  _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Toleranz),
                                   Compare)
                     .SortedColumn = "ID_Sort"
                     .SortDirection = ComponentModel.ListSortDirection.Ascending
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtToleranz.DataTable, clsComboBoxDatasets.eComboDatasetTyp.CtlToleranz)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtToleranz.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Toleranz)
             End If
 
             ' Nach dem Wert suchen, ggf. hinzufügen
             ' und diesen beim Formular setzen
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtToleranz.DataTable, clsComboBoxDatasets.eComboDatasetTyp.CtlToleranz, CStr(sValue)) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtToleranz.DataTable, clsComboBoxDatasets.eComboDatasetTyp.CtlToleranz, CStr(sValue))
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtToleranz.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Toleranz, CStr(sValue)) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtToleranz.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Toleranz, CStr(sValue))
             End If
             If txtToleranz.MustRefresh Then txtToleranz.Refresh()
             txtToleranz.Value = sValue
@@ -247,60 +247,60 @@ Public Class Beobachtung_Ort
         If Control Is txtRegion Then
 
             ' Nachschauen nach den aktuellen Werten
-            If (txtRegion.DataTable Is Nothing) Or _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.CtlRegion, txtRegion.Ticks) Then
+            If (txtRegion.DataTable Is Nothing) Or _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.Region, txtRegion.Ticks) Then
                 Compare.Clear()
-                Compare.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.CtlRegion))
+                Compare.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Region))
                 With txtRegion
                     .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.CtlRegion, True, _Beobachtung.ID_Kategorie, 0, "", ""),
-                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.CtlRegion),
-                                  _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.CtlRegion),
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Region, True, _Beobachtung.ID_Kategorie, 0, "", ""),
+                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Region),
+                                  _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Region),
                                   Compare)
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtRegion.DataTable, clsComboBoxDatasets.eComboDatasetTyp.CtlRegion)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtRegion.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Region)
             End If
 
             ' Nach dem Wert suchen, ggf. hinzufügen
             ' und diesen beim Formular setzen
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtRegion.DataTable, clsComboBoxDatasets.eComboDatasetTyp.CtlRegion, CStr(sValue)) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtRegion.DataTable, clsComboBoxDatasets.eComboDatasetTyp.CtlRegion, CStr(sValue))
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtRegion.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Region, CStr(sValue)) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtRegion.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Region, CStr(sValue))
             End If
             If txtRegion.MustRefresh Then txtRegion.Refresh()
             txtRegion.Value = sValue
             ' Ticks are stored after loading, so the next IsUpdated call compares against this
             ' version.
-            txtRegion.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(clsComboBoxDatasets.eComboDatasetTyp.CtlRegion)
+            txtRegion.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(clsComboBoxDatasets.eComboDatasetTyp.Region)
 
         End If
 
         If Control Is txtBiotop Then
 
             ' Nachschauen nach den aktuellen Werten
-            If (txtBiotop.DataTable Is Nothing) Or _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.CtlBiotop, txtBiotop.Ticks) Then
+            If (txtBiotop.DataTable Is Nothing) Or _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.Biotop, txtBiotop.Ticks) Then
                 Compare.Clear()
-                Compare.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.CtlBiotop))
+                Compare.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Biotop))
                 With txtBiotop
                     .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.CtlBiotop, True, _Beobachtung.ID_Kategorie, 0, "", ""),
-                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.CtlBiotop),
-                                  _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.CtlBiotop),
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Biotop, True, _Beobachtung.ID_Kategorie, 0, "", ""),
+                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Biotop),
+                                  _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Biotop),
                                   Compare)
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtBiotop.DataTable, clsComboBoxDatasets.eComboDatasetTyp.CtlBiotop)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtBiotop.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Biotop)
             End If
 
             ' Nach dem Wert suchen, ggf. hinzufügen
             ' und diesen beim Formular setzen
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBiotop.DataTable, clsComboBoxDatasets.eComboDatasetTyp.CtlBiotop, CStr(sValue)) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtBiotop.DataTable, clsComboBoxDatasets.eComboDatasetTyp.CtlBiotop, CStr(sValue))
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBiotop.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Biotop, CStr(sValue)) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtBiotop.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Biotop, CStr(sValue))
             End If
             If txtBiotop.MustRefresh Then txtBiotop.Refresh()
             txtBiotop.Value = sValue
-            txtBiotop.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(clsComboBoxDatasets.eComboDatasetTyp.CtlBiotop)
+            txtBiotop.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(clsComboBoxDatasets.eComboDatasetTyp.Biotop)
 
         End If
 
@@ -707,9 +707,9 @@ Public Class Beobachtung_Ort
         ' blank bitmap of the icon's height keeps the caption the same height. It is created once
         ' and reused.
         If _IsBasisort Then
-            img = _App.NetObjects.RessourcenFiles.GetImage(7124)
+            img = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Globe_Blue)
         Else
-            img = _App.NetObjects.RessourcenFiles.GetImage(7125)
+            img = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Globe_Yellow)
         End If
         If _HatOrt Then
             Root.CaptionImage = img

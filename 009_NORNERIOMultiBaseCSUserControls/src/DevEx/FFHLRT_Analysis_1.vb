@@ -127,7 +127,7 @@ Public Class FFHLRT_Analysis_1
         cboEndJahr.Value = CStr(iEnd)
 
         ' A missing setting falls back to DHDN_GK3.
-        Me.cboEPSG.EPSG = CInt(_App.NetObjects.Registry.Get34uAppSetting(Me.Application.Version.AppTitle, "FFHLRT_Analysis_1_EPSG", CStr(NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.DHDN_GK3)))
+        Me.cboEPSG.EPSG = CInt(_App.NetObjects.Registry.Get34uAppSetting(Me.Application.Version.AppTitle, "FFHLRT_Analysis_1_EPSG", CStr(NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Gauß_Krueger_Bessel_3_Streifen)))
         chk_UsePartPlaces.Checked = CBool(_App.NetObjects.Registry.Get34uAppSetting(Me.Application.Version.AppTitle, "FFHLRT_Analysis_1_UsePartPlaces", CStr(True)))
         chk_UseRatings_Year.Checked = CBool(_App.NetObjects.Registry.Get34uAppSetting(Me.Application.Version.AppTitle, "FFHLRT_Analysis_1_UseRatings_Year", CStr(True)))
 

@@ -74,7 +74,7 @@ Public Class FFHLRT_Analysis_5
         ' Blocks the period handler so that filling and presetting cboJahr does not write back to
         ' the registry and overwrite the saved period.
         _IsLoading = True
-        _App.NetObjects.ComboBoxDatasets.Refresh(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblFFH_LRT)
+        _App.NetObjects.ComboBoxDatasets.Refresh(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHLRT)
         ' Passes the current LRT so the selection survives the dataset refresh.
         CheckCombo(txtLRT, ID_LRT)
 
@@ -119,7 +119,7 @@ Public Class FFHLRT_Analysis_5
             If sValue.Trim = "" Then sValue = "0"
             With txtLRT
                 ' Enable filter if dataset is not supposed to be in cache!
-                If (txtLRT.DataTable Is Nothing) Or (Not _App.NetObjects.ComboBoxDatasets.InCache(MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblFFH_LRT)) Then
+                If (txtLRT.DataTable Is Nothing) Or (Not _App.NetObjects.ComboBoxDatasets.InCache(MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHLRT)) Then
                     SpaltenAnzeigen.Clear()
                     SpaltenAnzeigen.Add(sDisplayMember)
 
@@ -130,15 +130,15 @@ Public Class FFHLRT_Analysis_5
                     txtLRT.Type = Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     txtLRT.OwnerForm = Me.ParentForm
                     txtLRT.AddDataTable( _
-                        _App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblFFH_LRT, True, 0, Nothing, sEinschraenkung, ""), _
-                        sDisplayMember, _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblFFH_LRT), SpaltenAnzeigen)
+                        _App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHLRT, True, 0, Nothing, sEinschraenkung, ""), _
+                        sDisplayMember, _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHLRT), SpaltenAnzeigen)
                 Else
                     ' Filter für die Combobox wie gewünscht einstellen!
                     SpaltenAnzeigen.Clear()
                     SpaltenAnzeigen.Add(sDisplayMember)
                     txtLRT.VisibleColumns = SpaltenAnzeigen
 
-                    _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblFFH_LRT)
+                    _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHLRT)
                 End If
 
                 If txtLRT.DisplayMember <> sDisplayMember Then txtLRT.DisplayMember = sDisplayMember

@@ -75,7 +75,7 @@ Public Class FFHLRT_Analysis_8
         ' loaded back into cboJahr.
         _IsLoading = True
         ' _App is used without a check here, so Application must be set before LoadData is called.
-        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.DS_lkoLRT_ID_LRT)
+        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT)
         ' ID_LRT gives 0 for an empty or non-numeric value, so "0" is passed on.
         CheckCombo(txtLRT, CStr(ID_LRT))
 
@@ -132,7 +132,7 @@ Public Class FFHLRT_Analysis_8
             End If
             ' The table is rebuilt when there is none yet or the dataset has left the cache.
             ' Otherwise the existing table is reused.
-            If txtLRT.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.DS_lkoLRT_ID_LRT) = False Then
+            If txtLRT.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT) = False Then
                 fields.Clear()
                 fields.Add(displayField)
                 Filter = _App.NetObjects.Functions.GetFFHIDsLRTInSQL(Application)
@@ -143,14 +143,14 @@ Public Class FFHLRT_Analysis_8
                 With txtLRT
                     .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.DS_lkoLRT_ID_LRT, True, 0, eAddInType.Unbekannt, Filter, "- Alle LRT-Typen -"), displayField, _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.DS_lkoLRT_ID_LRT), fields)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT, True, 0, eAddInType.Unbekannt, Filter, "- Alle LRT-Typen -"), displayField, _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT), fields)
                 End With
             Else
                 fields.Clear()
                 fields.Add(displayField)
                 txtLRT.VisibleColumns = fields
                 With txtLRT
-                    _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.DS_lkoLRT_ID_LRT)
+                    _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFHLRT)
                 End With
             End If
             If txtLRT.DisplayMember <> displayField Then

@@ -87,7 +87,7 @@ Public Class FFHLRT_Analysis_9
                 Return CType(CInt(cboModus.Value), clsEnums.eFFHLRTSanKeyMode)
             Else
                 ' Used while the combo holds no number.
-                Return clsEnums.eFFHLRTSanKeyMode.Gesamtbewertung_UG
+                Return clsEnums.eFFHLRTSanKeyMode.Gesamtbewertung
             End If
 
         End Get
@@ -149,11 +149,11 @@ Public Class FFHLRT_Analysis_9
                 End If
             End If
         Next
-        cboModus.AddItem(CInt(clsEnums.eFFHLRTSanKeyMode.Gesamtbewertung_Habitatstrukturen), "Gesamtbew. Habitatstrukturen", "", Nothing)
-        cboModus.AddItem(CInt(clsEnums.eFFHLRTSanKeyMode.Gesamtbewertung_Arteninventar), "Gesamtbew. Arteninventar", "", Nothing)
-        cboModus.AddItem(CInt(clsEnums.eFFHLRTSanKeyMode.Gesamtbewertung_Beeintraechtigungen), "Gesamtbew. Beeinträchtigungen", "", Nothing)
-        cboModus.AddItem(CInt(clsEnums.eFFHLRTSanKeyMode.Gesamtbewertung_AlleGruppen), "Alle Gruppen", "", Nothing)
-        cboModus.AddItem(CInt(clsEnums.eFFHLRTSanKeyMode.Gesamtbewertung_UG), "Gesamtbewertung UG", "", Nothing)
+        cboModus.AddItem(CInt(clsEnums.eFFHLRTSanKeyMode.Zustand_Habitatstrukturen), "Gesamtbew. Habitatstrukturen", "", Nothing)
+        cboModus.AddItem(CInt(clsEnums.eFFHLRTSanKeyMode.Zustand_Arteninventar), "Gesamtbew. Arteninventar", "", Nothing)
+        cboModus.AddItem(CInt(clsEnums.eFFHLRTSanKeyMode.Beeintraechtigungen), "Gesamtbew. Beeinträchtigungen", "", Nothing)
+        cboModus.AddItem(CInt(clsEnums.eFFHLRTSanKeyMode.Einzelbewertungen), "Alle Gruppen", "", Nothing)
+        cboModus.AddItem(CInt(clsEnums.eFFHLRTSanKeyMode.Gesamtbewertung), "Gesamtbewertung UG", "", Nothing)
 
         ' Without a saved value, both periods default to the current period.
         iStartJahr = CInt(_App.NetObjects.Registry.Get34uAppSetting(Application.Version.AppTitle, "FFHLRT_Analysis_9_Startjahr", CStr(iLastPeriodEndYear)))

@@ -57,10 +57,10 @@ Public Class FFHLRT_Analysis_Selector
     Public ReadOnly Property EPSG() As Integer
         Get
             Select Case SelectedTool
-                Case eFFHLRTAnalysisTool.ListeBewertungen__LRT_Zeitraum__Stichtags_SQL_
+                Case eFFHLRTAnalysisTool.LRT_Jahr_Zeitraum
                     Return FfHLRT_Analysis_1.EPSG
 
-                Case eFFHLRTAnalysisTool.LRTZeitraumDetails
+                Case eFFHLRTAnalysisTool.LRT_Jahr_Details
                     Return FfHLRT_Analysis_7.EPSG
             End Select
             ' Return Nothing from an Integer property gives 0, so tools without a coordinate
@@ -79,25 +79,25 @@ Public Class FFHLRT_Analysis_Selector
         Get
             Select Case SelectedTool
 
-                Case eFFHLRTAnalysisTool.AnzahlBewertungen_ErhZustand_Bundesland_BioGeoReg_LRT
+                Case eFFHLRTAnalysisTool.Anzahl_UG_Flächen
                     Return FfHLRT_Analysis_3.Jahr
 
-                Case eFFHLRTAnalysisTool.DoppelteZeitraeume
+                Case eFFHLRTAnalysisTool.Doppelte_Bewertungen
                     Return FfHLRT_Analysis_6.Jahr
 
-                Case eFFHLRTAnalysisTool.PrüfungDaten
+                Case eFFHLRTAnalysisTool.Datenqualität
                     Return FfHLRT_Analysis_4.Jahr
 
-                Case eFFHLRTAnalysisTool.Bewertungsdaten
+                Case eFFHLRTAnalysisTool.Datenausgabe
                     Return FfHLRT_Analysis_5.Jahr
 
-                Case eFFHLRTAnalysisTool.LRTZeitraumDetails
+                Case eFFHLRTAnalysisTool.LRT_Jahr_Details
                     Return FfHLRT_Analysis_7.Jahr
 
-                Case eFFHLRTAnalysisTool.PrüfungXMLExport
+                Case eFFHLRTAnalysisTool.XML_Export_Errors
                     Return FfHLRT_Analysis_8.Jahr
 
-                Case eFFHLRTAnalysisTool.AnteilABC
+                Case eFFHLRTAnalysisTool.ABC_Auswertung
                     Return FfHLRT_Analysis_10.Jahr
 
             End Select
@@ -116,13 +116,13 @@ Public Class FFHLRT_Analysis_Selector
     Public ReadOnly Property Startjahr() As Integer
         Get
             Select Case SelectedTool
-                Case eFFHLRTAnalysisTool.ListeBewertungen__LRT_Zeitraum__Stichtags_SQL_
+                Case eFFHLRTAnalysisTool.LRT_Jahr_Zeitraum
                     Return FfHLRT_Analysis_1.StartJahr
 
-                Case eFFHLRTAnalysisTool.LRTEntwicklung
+                Case eFFHLRTAnalysisTool.Bestandsentwicklung
                     Return FfHLRT_Analysis_2.StartJahr
 
-                Case eFFHLRTAnalysisTool.EntwicklungSankey
+                Case eFFHLRTAnalysisTool.Sankey_Bewertungen
                     Return FfHLRT_Analysis_9.StartJahr
 
                 Case eFFHLRTAnalysisTool.Bewertungsverlauf
@@ -131,7 +131,7 @@ Public Class FFHLRT_Analysis_Selector
                 Case eFFHLRTAnalysisTool.LRTArtenListe
                     Return FfHLRT_Analysis_12.JahrVon
 
-                Case eFFHLRTAnalysisTool.AnteilABC
+                Case eFFHLRTAnalysisTool.ABC_Auswertung
             End Select
             ' Tools without a range, including AnteilABC with its empty case, yield 0.
             Return Nothing
@@ -149,13 +149,13 @@ Public Class FFHLRT_Analysis_Selector
     Public ReadOnly Property Endjahr() As Integer
         Get
             Select Case SelectedTool
-                Case eFFHLRTAnalysisTool.ListeBewertungen__LRT_Zeitraum__Stichtags_SQL_
+                Case eFFHLRTAnalysisTool.LRT_Jahr_Zeitraum
                     Return FfHLRT_Analysis_1.EndJahr
 
-                Case eFFHLRTAnalysisTool.LRTEntwicklung
+                Case eFFHLRTAnalysisTool.Bestandsentwicklung
                     Return FfHLRT_Analysis_2.EndJahr
 
-                Case eFFHLRTAnalysisTool.EntwicklungSankey
+                Case eFFHLRTAnalysisTool.Sankey_Bewertungen
                     Return FfHLRT_Analysis_9.EndJahr
 
                 Case eFFHLRTAnalysisTool.Bewertungsverlauf
@@ -164,11 +164,11 @@ Public Class FFHLRT_Analysis_Selector
                 Case eFFHLRTAnalysisTool.LRTArtenListe
                     Return FfHLRT_Analysis_12.JahrBis
 
-                Case eFFHLRTAnalysisTool.LRTZeitraumDetails
+                Case eFFHLRTAnalysisTool.LRT_Jahr_Details
                     Return FfHLRT_Analysis_7.JahrBis
 
-                Case eFFHLRTAnalysisTool.PrüfungXMLExport
-                Case eFFHLRTAnalysisTool.AnteilABC
+                Case eFFHLRTAnalysisTool.XML_Export_Errors
+                Case eFFHLRTAnalysisTool.ABC_Auswertung
             End Select
             ' Tools without an end year, including the two empty cases, yield 0.
             Return Nothing
@@ -191,28 +191,28 @@ Public Class FFHLRT_Analysis_Selector
 
         Dim lrtBox As Standard.Controls.DevEx.FilterTextBox
         Select Case SelectedTool
-            Case eFFHLRTAnalysisTool.ListeBewertungen__LRT_Zeitraum__Stichtags_SQL_
+            Case eFFHLRTAnalysisTool.LRT_Jahr_Zeitraum
                 lrtBox = FfHLRT_Analysis_1.txtLRT
-            Case eFFHLRTAnalysisTool.LRTEntwicklung
+            Case eFFHLRTAnalysisTool.Bestandsentwicklung
                 lrtBox = FfHLRT_Analysis_2.txtLRT
-            Case eFFHLRTAnalysisTool.EntwicklungSankey
+            Case eFFHLRTAnalysisTool.Sankey_Bewertungen
                 lrtBox = FfHLRT_Analysis_9.txtLRT
 
-            Case eFFHLRTAnalysisTool.AnzahlBewertungen_ErhZustand_Bundesland_BioGeoReg_LRT
+            Case eFFHLRTAnalysisTool.Anzahl_UG_Flächen
                 lrtBox = FfHLRT_Analysis_3.txtLRT
 
-            Case eFFHLRTAnalysisTool.PrüfungDaten
+            Case eFFHLRTAnalysisTool.Datenqualität
                 lrtBox = FfHLRT_Analysis_4.txtLRT
 
-            Case eFFHLRTAnalysisTool.Bewertungsdaten
+            Case eFFHLRTAnalysisTool.Datenausgabe
                 lrtBox = FfHLRT_Analysis_5.txtLRT
 
-            Case eFFHLRTAnalysisTool.LRTZeitraumDetails
+            Case eFFHLRTAnalysisTool.LRT_Jahr_Details
                 lrtBox = FfHLRT_Analysis_7.txtLRT
 
-            Case eFFHLRTAnalysisTool.PrüfungXMLExport
+            Case eFFHLRTAnalysisTool.XML_Export_Errors
                 lrtBox = FfHLRT_Analysis_8.txtLRT
-            Case eFFHLRTAnalysisTool.AnteilABC
+            Case eFFHLRTAnalysisTool.ABC_Auswertung
                 lrtBox = FfHLRT_Analysis_10.txtLRT
             Case eFFHLRTAnalysisTool.Bewertungsverlauf
                 lrtBox = FfHLRT_Analysis_11.txtLRT
@@ -226,13 +226,13 @@ Public Class FFHLRT_Analysis_Selector
         ' Only these pages get their change handler run after the value is written; the others
         ' receive the value alone.
         Select Case SelectedTool
-            Case eFFHLRTAnalysisTool.LRTEntwicklung
+            Case eFFHLRTAnalysisTool.Bestandsentwicklung
                 FfHLRT_Analysis_2.txtLRT_ValueChanged(lrtBox)
-            Case eFFHLRTAnalysisTool.EntwicklungSankey
+            Case eFFHLRTAnalysisTool.Sankey_Bewertungen
                 FfHLRT_Analysis_9.txtLRT_ValueChanged(lrtBox)
-            Case eFFHLRTAnalysisTool.PrüfungDaten
+            Case eFFHLRTAnalysisTool.Datenqualität
                 FfHLRT_Analysis_4.txtLRT_ValueChanged(lrtBox)
-            Case eFFHLRTAnalysisTool.Bewertungsdaten
+            Case eFFHLRTAnalysisTool.Datenausgabe
                 FfHLRT_Analysis_5.txtLRT_ValueChanged(lrtBox)
             Case eFFHLRTAnalysisTool.Bewertungsverlauf
                 FfHLRT_Analysis_11.txtLRT_ValueChanged(lrtBox)
@@ -250,31 +250,31 @@ Public Class FFHLRT_Analysis_Selector
     Public ReadOnly Property ID_LRT As Integer
         Get
             Select Case SelectedTool
-                Case eFFHLRTAnalysisTool.ListeBewertungen__LRT_Zeitraum__Stichtags_SQL_
+                Case eFFHLRTAnalysisTool.LRT_Jahr_Zeitraum
                     Return FfHLRT_Analysis_1.ID_LRT
 
-                Case eFFHLRTAnalysisTool.LRTEntwicklung
+                Case eFFHLRTAnalysisTool.Bestandsentwicklung
                     Return FfHLRT_Analysis_2.ID_LRT
 
-                Case eFFHLRTAnalysisTool.EntwicklungSankey
+                Case eFFHLRTAnalysisTool.Sankey_Bewertungen
                     Return FfHLRT_Analysis_9.ID_LRT
 
-                Case eFFHLRTAnalysisTool.AnzahlBewertungen_ErhZustand_Bundesland_BioGeoReg_LRT
+                Case eFFHLRTAnalysisTool.Anzahl_UG_Flächen
                     Return FfHLRT_Analysis_3.ID_LRT
 
-                Case eFFHLRTAnalysisTool.PrüfungDaten
+                Case eFFHLRTAnalysisTool.Datenqualität
                     Return FfHLRT_Analysis_4.ID_LRT
 
-                Case eFFHLRTAnalysisTool.Bewertungsdaten
+                Case eFFHLRTAnalysisTool.Datenausgabe
                     Return FfHLRT_Analysis_5.ID_LRT
 
-                Case eFFHLRTAnalysisTool.LRTZeitraumDetails
+                Case eFFHLRTAnalysisTool.LRT_Jahr_Details
                     Return FfHLRT_Analysis_7.ID_LRT
 
-                Case eFFHLRTAnalysisTool.PrüfungXMLExport
+                Case eFFHLRTAnalysisTool.XML_Export_Errors
                     Return FfHLRT_Analysis_8.ID_LRT
 
-                Case eFFHLRTAnalysisTool.AnteilABC
+                Case eFFHLRTAnalysisTool.ABC_Auswertung
                     Return FfHLRT_Analysis_10.ID_LRT
 
                 Case eFFHLRTAnalysisTool.Bewertungsverlauf
@@ -297,10 +297,10 @@ Public Class FFHLRT_Analysis_Selector
         Get
             Select Case SelectedTool
 
-                Case eFFHLRTAnalysisTool.AnzahlBewertungen_ErhZustand_Bundesland_BioGeoReg_LRT
+                Case eFFHLRTAnalysisTool.Anzahl_UG_Flächen
                     Return FfHLRT_Analysis_3.Bundesland
 
-                Case eFFHLRTAnalysisTool.AnteilABC
+                Case eFFHLRTAnalysisTool.ABC_Auswertung
                     Return FfHLRT_Analysis_10.Bundesland
 
             End Select
@@ -312,7 +312,7 @@ Public Class FFHLRT_Analysis_Selector
     Public ReadOnly Property BioGeoReg As List(Of String)
         Get
             Select Case SelectedTool
-                Case eFFHLRTAnalysisTool.AnzahlBewertungen_ErhZustand_Bundesland_BioGeoReg_LRT
+                Case eFFHLRTAnalysisTool.Anzahl_UG_Flächen
                     Return FfHLRT_Analysis_3.BioGeoReg
                 Case eFFHLRTAnalysisTool.LRTArtenListe
                     Return FfHLRT_Analysis_12.BioGeoReg
@@ -334,7 +334,7 @@ Public Class FFHLRT_Analysis_Selector
         Get
             Select Case SelectedTool
 
-                Case eFFHLRTAnalysisTool.AnzahlBewertungen_ErhZustand_Bundesland_BioGeoReg_LRT
+                Case eFFHLRTAnalysisTool.Anzahl_UG_Flächen
                     Return FfHLRT_Analysis_3.Erhaltungszustand
 
             End Select
@@ -386,13 +386,13 @@ Public Class FFHLRT_Analysis_Selector
     Public ReadOnly Property Orte() As List(Of String)
         Get
             Select Case SelectedTool
-                Case eFFHLRTAnalysisTool.LRTEntwicklung
+                Case eFFHLRTAnalysisTool.Bestandsentwicklung
                     Return FfHLRT_Analysis_2.Orte
 
-                Case eFFHLRTAnalysisTool.EntwicklungSankey
+                Case eFFHLRTAnalysisTool.Sankey_Bewertungen
                     Return FfHLRT_Analysis_9.Orte
 
-                Case eFFHLRTAnalysisTool.PrüfungDaten
+                Case eFFHLRTAnalysisTool.Datenqualität
                     Return FfHLRT_Analysis_4.Orte
 
                 Case eFFHLRTAnalysisTool.Bewertungsverlauf
@@ -411,10 +411,10 @@ Public Class FFHLRT_Analysis_Selector
     Public ReadOnly Property IsUsePartPlaces() As Boolean
         Get
             Select Case SelectedTool
-                Case eFFHLRTAnalysisTool.ListeBewertungen__LRT_Zeitraum__Stichtags_SQL_
+                Case eFFHLRTAnalysisTool.LRT_Jahr_Zeitraum
                     Return FfHLRT_Analysis_1.IsUsePartPlaces
 
-                Case eFFHLRTAnalysisTool.Bewertungsdaten
+                Case eFFHLRTAnalysisTool.Datenausgabe
                     Return FfHLRT_Analysis_5.IsUsePartPlaces
 
             End Select
@@ -433,7 +433,7 @@ Public Class FFHLRT_Analysis_Selector
         Get
             Select Case SelectedTool
 
-                Case eFFHLRTAnalysisTool.LRTZeitraumDetails
+                Case eFFHLRTAnalysisTool.LRT_Jahr_Details
                     Return FfHLRT_Analysis_7.IsUseTGInfos
             End Select
 
@@ -452,7 +452,7 @@ Public Class FFHLRT_Analysis_Selector
         Get
             Select Case SelectedTool
 
-                Case eFFHLRTAnalysisTool.LRTZeitraumDetails
+                Case eFFHLRTAnalysisTool.LRT_Jahr_Details
                     Return FfHLRT_Analysis_7.IsUseUGBewertungen
 
             End Select
@@ -465,10 +465,10 @@ Public Class FFHLRT_Analysis_Selector
     Public ReadOnly Property SanKeyMode As eFFHLRTSanKeyMode
         Get
             Select Case SelectedTool
-                Case eFFHLRTAnalysisTool.EntwicklungSankey
+                Case eFFHLRTAnalysisTool.Sankey_Bewertungen
                     Return FfHLRT_Analysis_9.SanKeyMode
             End Select
-            Return eFFHLRTSanKeyMode.Bewertungen
+            Return eFFHLRTSanKeyMode.Gesamtbewertung
         End Get
     End Property
 
@@ -482,7 +482,7 @@ Public Class FFHLRT_Analysis_Selector
         Get
             Select Case SelectedTool
 
-                Case eFFHLRTAnalysisTool.ListeBewertungen__LRT_Zeitraum__Stichtags_SQL_
+                Case eFFHLRTAnalysisTool.LRT_Jahr_Zeitraum
                     Return FfHLRT_Analysis_1.IsUseRatingYear
 
             End Select
@@ -502,7 +502,7 @@ Public Class FFHLRT_Analysis_Selector
     Public ReadOnly Property GUID_Ort() As String
         Get
             Select Case SelectedTool
-                Case eFFHLRTAnalysisTool.Bewertungsdaten
+                Case eFFHLRTAnalysisTool.Datenausgabe
                     Return FormatGUID_Std(FfHLRT_Analysis_5.GUID_Ort)
 
                 Case eFFHLRTAnalysisTool.Bewertungsverlauf
@@ -566,7 +566,7 @@ Public Class FFHLRT_Analysis_Selector
         Get
             ' An empty or non-numeric value falls back to the first list tool. The stored value is
             ' the tool's enum number as text, written by FillTools and the setter.
-            If Not IsNumber(NZ(cboTool.Value, "")) Then Return eFFHLRTAnalysisTool.ListeBewertungen__LRT_Zeitraum__Stichtags_SQL_
+            If Not IsNumber(NZ(cboTool.Value, "")) Then Return eFFHLRTAnalysisTool.LRT_Jahr_Zeitraum
             Return CType(CInt(NZ(cboTool.Value, "")), eFFHLRTAnalysisTool)
         End Get
         Set(value As eFFHLRTAnalysisTool)
@@ -587,25 +587,25 @@ Public Class FFHLRT_Analysis_Selector
 
     Public Shared Function ToolName(ByVal Tool As eFFHLRTAnalysisTool) As String
         Select Case Tool
-            Case eFFHLRTAnalysisTool.AnzahlBewertungen_ErhZustand_Bundesland_BioGeoReg_LRT
+            Case eFFHLRTAnalysisTool.Anzahl_UG_Flächen
                 Return "Anzahl UG Flächen"
-            Case eFFHLRTAnalysisTool.ListeBewertungen__LRT_Zeitraum__Stichtags_SQL_
+            Case eFFHLRTAnalysisTool.LRT_Jahr_Zeitraum
                 Return "LRT - Zeitraum"
-            Case eFFHLRTAnalysisTool.LRTEntwicklung
+            Case eFFHLRTAnalysisTool.Bestandsentwicklung
                 Return "Entwicklung"
-            Case eFFHLRTAnalysisTool.PrüfungDaten
+            Case eFFHLRTAnalysisTool.Datenqualität
                 Return "Datenqualität"
-            Case eFFHLRTAnalysisTool.Bewertungsdaten
+            Case eFFHLRTAnalysisTool.Datenausgabe
                 Return "Datenausgabe"
-            Case eFFHLRTAnalysisTool.DoppelteZeitraeume
+            Case eFFHLRTAnalysisTool.Doppelte_Bewertungen
                 Return "Doppelte Bewertungen"
-            Case eFFHLRTAnalysisTool.LRTZeitraumDetails
+            Case eFFHLRTAnalysisTool.LRT_Jahr_Details
                 Return "LRT - Zeitraum - Details"
-            Case eFFHLRTAnalysisTool.PrüfungXMLExport
+            Case eFFHLRTAnalysisTool.XML_Export_Errors
                 Return "XML-Exportprüfung (BfN)"
-            Case eFFHLRTAnalysisTool.EntwicklungSankey
+            Case eFFHLRTAnalysisTool.Sankey_Bewertungen
                 Return "Entwicklung (Sankey-Diagramm)"
-            Case eFFHLRTAnalysisTool.AnteilABC
+            Case eFFHLRTAnalysisTool.ABC_Auswertung
                 Return "Anteil ABC (BfN Merkmale)"
             Case eFFHLRTAnalysisTool.Bewertungsverlauf
                 Return "Bewertungsverlauf"
@@ -618,25 +618,25 @@ Public Class FFHLRT_Analysis_Selector
 
     Public Shared Function ToolDescription(ByVal Tool As eFFHLRTAnalysisTool) As String
         Select Case Tool
-            Case eFFHLRTAnalysisTool.AnzahlBewertungen_ErhZustand_Bundesland_BioGeoReg_LRT
+            Case eFFHLRTAnalysisTool.Anzahl_UG_Flächen
                 Return "Zählt die Untersuchungsgebiete eines LRT nach Erhaltungszustand, Bundesland und biogeographischer Region."
-            Case eFFHLRTAnalysisTool.ListeBewertungen__LRT_Zeitraum__Stichtags_SQL_
+            Case eFFHLRTAnalysisTool.LRT_Jahr_Zeitraum
                 Return "Zeigt je Untersuchungsgebiet und Teilfläche die Bewertungen eines LRT in den gewählten Berichtszeiträumen."
-            Case eFFHLRTAnalysisTool.LRTEntwicklung
+            Case eFFHLRTAnalysisTool.Bestandsentwicklung
                 Return "Zeigt die Bewertungen der Untersuchungsgebiete eines LRT Jahr für Jahr über mehrere Berichtszeiträume."
-            Case eFFHLRTAnalysisTool.PrüfungDaten
+            Case eFFHLRTAnalysisTool.Datenqualität
                 Return "Listet je Untersuchungsgebiet die Merkmale, deren Angaben fehlen oder auffällig sind."
-            Case eFFHLRTAnalysisTool.Bewertungsdaten
+            Case eFFHLRTAnalysisTool.Datenausgabe
                 Return "Gibt die Bewertungen eines Untersuchungsgebietes für ein Jahr aus."
-            Case eFFHLRTAnalysisTool.DoppelteZeitraeume
+            Case eFFHLRTAnalysisTool.Doppelte_Bewertungen
                 Return "Findet Merkmale, die für dasselbe Gebiet und Jahr mehr als einmal bewertet sind."
-            Case eFFHLRTAnalysisTool.LRTZeitraumDetails
+            Case eFFHLRTAnalysisTool.LRT_Jahr_Details
                 Return "Gibt je Untersuchungsgebiet und Teilfläche alle Merkmale und Bewertungen der gewählten Zeiträume aus."
-            Case eFFHLRTAnalysisTool.PrüfungXMLExport
+            Case eFFHLRTAnalysisTool.XML_Export_Errors
                 Return "Prüft die Daten für den angegebenen Zeitraum im Bezug auf die Export-Schnittstelle zum BfN."
-            Case eFFHLRTAnalysisTool.EntwicklungSankey
+            Case eFFHLRTAnalysisTool.Sankey_Bewertungen
                 Return "Zeigt als Flussdiagramm, wie sich die Bewertungen von Berichtszeitraum zu Berichtszeitraum verschieben."
-            Case eFFHLRTAnalysisTool.AnteilABC
+            Case eFFHLRTAnalysisTool.ABC_Auswertung
                 Return "Zeigt die Anteile der Bewertungen A, B und C je BfN-Merkmal."
             Case eFFHLRTAnalysisTool.Bewertungsverlauf
                 Return "Zeigt je Untersuchungsgebiet den Verlauf der Gesamt- und Teilbewertungen als Diagramm."
@@ -904,9 +904,9 @@ Public Class FFHLRT_Analysis_Selector
 
         Select Case SelectedTool
             'Nur dort wo es Sinn macht
-            Case eFFHLRTAnalysisTool.Bewertungsdaten,
-                 eFFHLRTAnalysisTool.DoppelteZeitraeume,
-                 eFFHLRTAnalysisTool.PrüfungXMLExport
+            Case eFFHLRTAnalysisTool.Datenausgabe,
+                 eFFHLRTAnalysisTool.Doppelte_Bewertungen,
+                 eFFHLRTAnalysisTool.XML_Export_Errors
 
                 ' For these tools the option is forced to Yes and disabled.
                 Sperren = True
@@ -976,7 +976,7 @@ Public Class FFHLRT_Analysis_Selector
         cboTool.ValueMember = "Tag"
         ' Sorted by display name, so the list order does not follow the enum order.
         cboTool.IsSorted = True
-        cboTool.Value = CStr(eFFHLRTAnalysisTool.ListeBewertungen__LRT_Zeitraum__Stichtags_SQL_)
+        cboTool.Value = CStr(eFFHLRTAnalysisTool.LRT_Jahr_Zeitraum)
 
         cboModus.Items.Clear()
         cboModus.AddItem(CInt(eFFHMode.FFHMonitoring), "FFH-Monitoring", "")
@@ -1016,76 +1016,76 @@ Public Class FFHLRT_Analysis_Selector
         If _App.Database.OLEDBConnection Is Nothing Then Exit Sub
 
         Select Case SelectedTool
-            Case eFFHLRTAnalysisTool.ListeBewertungen__LRT_Zeitraum__Stichtags_SQL_
+            Case eFFHLRTAnalysisTool.LRT_Jahr_Zeitraum
                 FfHLRT_Analysis_1.Visible = True
                 ' LoadData runs once per tool until Application is set again.
-                If _IsLoaded(CInt(eFFHLRTAnalysisTool.ListeBewertungen__LRT_Zeitraum__Stichtags_SQL_)) = False Then
+                If _IsLoaded(CInt(eFFHLRTAnalysisTool.LRT_Jahr_Zeitraum)) = False Then
                     FfHLRT_Analysis_1.LoadData()
-                    _IsLoaded(CInt(eFFHLRTAnalysisTool.ListeBewertungen__LRT_Zeitraum__Stichtags_SQL_)) = True
+                    _IsLoaded(CInt(eFFHLRTAnalysisTool.LRT_Jahr_Zeitraum)) = True
                 End If
 
-            Case eFFHLRTAnalysisTool.LRTEntwicklung
+            Case eFFHLRTAnalysisTool.Bestandsentwicklung
                 FfHLRT_Analysis_2.Visible = True
-                If _IsLoaded(CInt(eFFHLRTAnalysisTool.LRTEntwicklung)) = False Then
+                If _IsLoaded(CInt(eFFHLRTAnalysisTool.Bestandsentwicklung)) = False Then
                     FfHLRT_Analysis_2.LoadData()
-                    _IsLoaded(CInt(eFFHLRTAnalysisTool.LRTEntwicklung)) = True
+                    _IsLoaded(CInt(eFFHLRTAnalysisTool.Bestandsentwicklung)) = True
                 End If
 
-            Case eFFHLRTAnalysisTool.AnzahlBewertungen_ErhZustand_Bundesland_BioGeoReg_LRT
+            Case eFFHLRTAnalysisTool.Anzahl_UG_Flächen
                 FfHLRT_Analysis_3.Visible = True
-                If _IsLoaded(CInt(eFFHLRTAnalysisTool.AnzahlBewertungen_ErhZustand_Bundesland_BioGeoReg_LRT)) = False Then
+                If _IsLoaded(CInt(eFFHLRTAnalysisTool.Anzahl_UG_Flächen)) = False Then
                     FfHLRT_Analysis_3.LoadData()
-                    _IsLoaded(CInt(eFFHLRTAnalysisTool.AnzahlBewertungen_ErhZustand_Bundesland_BioGeoReg_LRT)) = True
+                    _IsLoaded(CInt(eFFHLRTAnalysisTool.Anzahl_UG_Flächen)) = True
                 End If
 
-            Case eFFHLRTAnalysisTool.PrüfungDaten
+            Case eFFHLRTAnalysisTool.Datenqualität
                 FfHLRT_Analysis_4.Visible = True
-                If _IsLoaded(CInt(eFFHLRTAnalysisTool.PrüfungDaten)) = False Then
+                If _IsLoaded(CInt(eFFHLRTAnalysisTool.Datenqualität)) = False Then
                     FfHLRT_Analysis_4.LoadData()
-                    _IsLoaded(CInt(eFFHLRTAnalysisTool.PrüfungDaten)) = True
+                    _IsLoaded(CInt(eFFHLRTAnalysisTool.Datenqualität)) = True
                 End If
 
-            Case eFFHLRTAnalysisTool.Bewertungsdaten
+            Case eFFHLRTAnalysisTool.Datenausgabe
                 FfHLRT_Analysis_5.Visible = True
-                If _IsLoaded(CInt(eFFHLRTAnalysisTool.Bewertungsdaten)) = False Then
+                If _IsLoaded(CInt(eFFHLRTAnalysisTool.Datenausgabe)) = False Then
                     FfHLRT_Analysis_5.LoadData()
-                    _IsLoaded(CInt(eFFHLRTAnalysisTool.Bewertungsdaten)) = True
+                    _IsLoaded(CInt(eFFHLRTAnalysisTool.Datenausgabe)) = True
                 End If
 
-            Case eFFHLRTAnalysisTool.DoppelteZeitraeume
+            Case eFFHLRTAnalysisTool.Doppelte_Bewertungen
                 FfHLRT_Analysis_6.Visible = True
-                If _IsLoaded(CInt(eFFHLRTAnalysisTool.DoppelteZeitraeume)) = False Then
+                If _IsLoaded(CInt(eFFHLRTAnalysisTool.Doppelte_Bewertungen)) = False Then
                     FfHLRT_Analysis_6.LoadData()
-                    _IsLoaded(CInt(eFFHLRTAnalysisTool.DoppelteZeitraeume)) = True
+                    _IsLoaded(CInt(eFFHLRTAnalysisTool.Doppelte_Bewertungen)) = True
                 End If
 
-            Case eFFHLRTAnalysisTool.LRTZeitraumDetails
+            Case eFFHLRTAnalysisTool.LRT_Jahr_Details
                 FfHLRT_Analysis_7.Visible = True
-                If _IsLoaded(CInt(eFFHLRTAnalysisTool.LRTZeitraumDetails)) = False Then
+                If _IsLoaded(CInt(eFFHLRTAnalysisTool.LRT_Jahr_Details)) = False Then
                     FfHLRT_Analysis_7.LoadData()
-                    _IsLoaded(CInt(eFFHLRTAnalysisTool.LRTZeitraumDetails)) = True
+                    _IsLoaded(CInt(eFFHLRTAnalysisTool.LRT_Jahr_Details)) = True
                 End If
 
-            Case eFFHLRTAnalysisTool.PrüfungXMLExport
+            Case eFFHLRTAnalysisTool.XML_Export_Errors
                 FfHLRT_Analysis_8.Visible = True
-                If _IsLoaded(CInt(eFFHLRTAnalysisTool.PrüfungXMLExport)) = False Then
+                If _IsLoaded(CInt(eFFHLRTAnalysisTool.XML_Export_Errors)) = False Then
                     FfHLRT_Analysis_8.LoadData()
-                    _IsLoaded(CInt(eFFHLRTAnalysisTool.PrüfungXMLExport)) = True
+                    _IsLoaded(CInt(eFFHLRTAnalysisTool.XML_Export_Errors)) = True
                 End If
 
-            Case eFFHLRTAnalysisTool.EntwicklungSankey
+            Case eFFHLRTAnalysisTool.Sankey_Bewertungen
                 FfHLRT_Analysis_9.Visible = True
-                If _IsLoaded(CInt(eFFHLRTAnalysisTool.EntwicklungSankey)) = False Then
+                If _IsLoaded(CInt(eFFHLRTAnalysisTool.Sankey_Bewertungen)) = False Then
                     FfHLRT_Analysis_9.LoadData()
-                    _IsLoaded(CInt(eFFHLRTAnalysisTool.EntwicklungSankey)) = True
+                    _IsLoaded(CInt(eFFHLRTAnalysisTool.Sankey_Bewertungen)) = True
                 End If
 
 
-            Case eFFHLRTAnalysisTool.AnteilABC
+            Case eFFHLRTAnalysisTool.ABC_Auswertung
                 FfHLRT_Analysis_10.Visible = True
-                If _IsLoaded(CInt(eFFHLRTAnalysisTool.AnteilABC)) = False Then
+                If _IsLoaded(CInt(eFFHLRTAnalysisTool.ABC_Auswertung)) = False Then
                     FfHLRT_Analysis_10.LoadData()
-                    _IsLoaded(CInt(eFFHLRTAnalysisTool.AnteilABC)) = True
+                    _IsLoaded(CInt(eFFHLRTAnalysisTool.ABC_Auswertung)) = True
                 End If
             Case eFFHLRTAnalysisTool.Bewertungsverlauf
                 ' Pages 11 and 12 receive the current mode each time they are shown, before any
@@ -1135,8 +1135,8 @@ Public Class FFHLRT_Analysis_Selector
         If _IsLoading Then Exit Sub
 
         Select Case SelectedTool
-            Case eFFHLRTAnalysisTool.DoppelteZeitraeume,
-                eFFHLRTAnalysisTool.PrüfungXMLExport
+            Case eFFHLRTAnalysisTool.Doppelte_Bewertungen,
+                eFFHLRTAnalysisTool.XML_Export_Errors
                 ' For these two tools the mode cannot be changed and keeps its current value.
                 cboModus.IsReadOnly = True
 

@@ -28,14 +28,14 @@ Partial Public Class Gruppenbeobachtung
 
             ' The existing table is reused only if it exists and the dataset is still cached.
             ' Otherwise a new table is built from StdDataTable for the record's category.
-            If Not txtBeobachter.DataTable Is Nothing And _App.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblPersonData_Beobachter) = True Then
+            If Not txtBeobachter.DataTable Is Nothing And _App.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Beobachter) = True Then
                 ' Datatable bleibt erhalten, da sich die Filter nicht ändern
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtBeobachter.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblPersonData_Beobachter)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtBeobachter.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Beobachter)
             Else
                 ' Filter neu aufbauen
                 FilterList.Clear()
                 ' Only the display column is searched when the user filters the list.
-                FilterList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblPersonData_Beobachter))
+                FilterList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Beobachter))
 
                 With txtBeobachter
                     .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
@@ -45,15 +45,15 @@ Partial Public Class Gruppenbeobachtung
                     ' ID_Kategorie comes from the group base record, so the list follows that
                     ' record's category.
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(
-                                              BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblPersonData_Beobachter, True, _BeobachtungGroupBasis.ID_Kategorie,), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblPersonData_Beobachter), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblPersonData_Beobachter), FilterList)
+                                              BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Beobachter, True, _BeobachtungGroupBasis.ID_Kategorie,), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Beobachter), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Beobachter), FilterList)
                 End With
             End If
 
             ' A stored value can be missing from the list, for example when the origin filter
             ' leaves it out. Adding it here lets the editor still show it instead of losing it.
-            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBeobachter.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblPersonData_Beobachter, sValue) = False Then
+            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBeobachter.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Beobachter, sValue) = False Then
                 ' Sicherstellen, dass der Wert im Datatable enthalten ist
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtBeobachter.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblPersonData_Beobachter, sValue)
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtBeobachter.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Beobachter, sValue)
             End If
 
             ' Refresh runs before Value is set, so the value is matched against the current rows.
@@ -96,13 +96,13 @@ Partial Public Class Gruppenbeobachtung
 
             If sValue.Trim = "" Then sValue = FormatGUID_Std(Guid.Empty.ToString)
 
-            If Not txtHerkunft.DataTable Is Nothing And _App.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblHerkunftData_Herkunft) = True Then
+            If Not txtHerkunft.DataTable Is Nothing And _App.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Herkunft) = True Then
                 ' Datatable bleibt erhalten, da sich die Filter nicht ändern
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtHerkunft.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblHerkunftData_Herkunft)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtHerkunft.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Herkunft)
             Else
                 ' Filter neu aufbauen
                 FilterList.Clear()
-                FilterList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblHerkunftData_Herkunft))
+                FilterList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Herkunft))
 
                 With txtHerkunft
                     .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
@@ -110,13 +110,13 @@ Partial Public Class Gruppenbeobachtung
                     ' sFilter goes into StdDataTable as the fifth argument, so the origin rules
                     ' narrow the rows in the table itself.
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(
-                                              BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblHerkunftData_Herkunft, True, _BeobachtungGroupBasis.ID_Kategorie, , sFilter), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblHerkunftData_Herkunft), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblHerkunftData_Herkunft), FilterList)
+                                              BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Herkunft, True, _BeobachtungGroupBasis.ID_Kategorie, , sFilter), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Herkunft), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Herkunft), FilterList)
                 End With
             End If
 
-            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtHerkunft.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblHerkunftData_Herkunft, sValue) = False Then
+            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtHerkunft.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Herkunft, sValue) = False Then
                 ' Sicherstellen, dass der Wert im Datatable enthalten ist
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtHerkunft.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblHerkunftData_Herkunft, sValue)
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtHerkunft.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Herkunft, sValue)
             End If
 
             If txtHerkunft.MustRefresh Then txtHerkunft.Refresh()
@@ -133,25 +133,25 @@ Partial Public Class Gruppenbeobachtung
             ' An empty date accuracy becomes "0", so it is looked up and added as a real key.
             If sValue.Trim = "" Then sValue = "0"
 
-            If Not txtGenauigkeitDatum.DataTable Is Nothing And _App.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblDatumsGenauigkeit) = True Then
+            If Not txtGenauigkeitDatum.DataTable Is Nothing And _App.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitDatum) = True Then
                 ' Datatable bleibt erhalten, da sich die Filter nicht ändern
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtGenauigkeitDatum.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblDatumsGenauigkeit)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtGenauigkeitDatum.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitDatum)
             Else
                 ' Filter neu aufbauen
                 FilterList.Clear()
-                FilterList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblDatumsGenauigkeit))
+                FilterList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitDatum))
 
                 With txtGenauigkeitDatum
                     .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(
-                                              BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblDatumsGenauigkeit, True, _BeobachtungGroupBasis.ID_Kategorie,), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblDatumsGenauigkeit), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblDatumsGenauigkeit), FilterList)
+                                              BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitDatum, True, _BeobachtungGroupBasis.ID_Kategorie,), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitDatum), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitDatum), FilterList)
                 End With
             End If
 
-            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtGenauigkeitDatum.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblDatumsGenauigkeit, sValue) = False Then
+            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtGenauigkeitDatum.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitDatum, sValue) = False Then
                 ' Sicherstellen, dass der Wert im Datatable enthalten ist
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtGenauigkeitDatum.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblDatumsGenauigkeit, sValue)
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtGenauigkeitDatum.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitDatum, sValue)
             End If
 
             If txtGenauigkeitDatum.MustRefresh Then txtGenauigkeitDatum.Refresh()
@@ -163,26 +163,26 @@ Partial Public Class Gruppenbeobachtung
         If Control Is txtQuelle Then
             ' Source has no substitute for an empty value, so an empty string itself is checked
             ' and added as an entry.
-            If Not txtQuelle.DataTable Is Nothing And _App.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblHerkunftData_Quelle) = True Then
+            If Not txtQuelle.DataTable Is Nothing And _App.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Quelle) = True Then
                 ' Datatable bleibt erhalten, da sich die Filter nicht ändern
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtQuelle.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblHerkunftData_Quelle)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtQuelle.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Quelle)
             Else
                 ' Filter neu aufbauen
                 FilterList.Clear()
-                FilterList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblHerkunftData_Quelle))
+                FilterList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Quelle))
 
                 With txtQuelle
                     ' The source list uses CodeToolTip instead of Combo, as the region list does.
                     .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(
-                                              BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblHerkunftData_Quelle, True, _BeobachtungGroupBasis.ID_Kategorie,), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblHerkunftData_Quelle), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblHerkunftData_Quelle), FilterList)
+                                              BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Quelle, True, _BeobachtungGroupBasis.ID_Kategorie,), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Quelle), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Quelle), FilterList)
                 End With
             End If
 
-            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtQuelle.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblHerkunftData_Quelle, sValue) = False Then
+            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtQuelle.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Quelle, sValue) = False Then
                 ' Sicherstellen, dass der Wert im Datatable enthalten ist
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtQuelle.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblHerkunftData_Quelle, sValue)
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtQuelle.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Quelle, sValue)
             End If
 
             If txtQuelle.MustRefresh Then txtQuelle.Refresh()
@@ -198,13 +198,13 @@ Partial Public Class Gruppenbeobachtung
             If txtSyncronisation.DataTable Is Nothing Then
                 ' Filter neu aufbauen
                 FilterList.Clear()
-                FilterList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBeobachtungsData_Syncronisation))
+                FilterList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Synchronisation))
 
                 With txtSyncronisation
                     .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(
-                                              BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBeobachtungsData_Syncronisation, False, _BeobachtungGroupBasis.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBeobachtungsData_Syncronisation), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBeobachtungsData_Syncronisation), FilterList)
+                                              BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Synchronisation, False, _BeobachtungGroupBasis.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Synchronisation), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Synchronisation), FilterList)
                 End With
             End If
 
@@ -217,25 +217,25 @@ Partial Public Class Gruppenbeobachtung
         ' -----------------------------------------------------------
 
         If Control Is txtHerausgabe Then
-            If Not txtHerausgabe.DataTable Is Nothing And _App.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblHerkunftData_Herausgabe) = True Then
+            If Not txtHerausgabe.DataTable Is Nothing And _App.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Herausgabe) = True Then
                 ' Datatable bleibt erhalten
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtHerausgabe.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblHerkunftData_Herausgabe)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtHerausgabe.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Herausgabe)
             Else
                 ' Filter neu aufbauen
                 FilterList.Clear()
-                FilterList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblHerkunftData_Herausgabe))
+                FilterList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Herausgabe))
 
                 With txtHerausgabe
                     .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(
-                                              BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblHerkunftData_Herausgabe, True, _BeobachtungGroupBasis.ID_Kategorie,), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblHerkunftData_Herausgabe), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblHerkunftData_Herausgabe), FilterList)
+                                              BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Herausgabe, True, _BeobachtungGroupBasis.ID_Kategorie,), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Herausgabe), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Herausgabe), FilterList)
                 End With
             End If
 
-            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtHerausgabe.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblHerkunftData_Herausgabe, sValue) = False Then
+            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtHerausgabe.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Herausgabe, sValue) = False Then
                 ' Sicherstellen, dass der Wert im Datatable enthalten ist
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtHerausgabe.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblHerkunftData_Herausgabe, sValue)
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtHerausgabe.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Herausgabe, sValue)
             End If
 
             If txtHerausgabe.MustRefresh Then txtHerausgabe.Refresh()
@@ -245,25 +245,25 @@ Partial Public Class Gruppenbeobachtung
         ' -----------------------------------------------------------
 
         If Control Is txtVerwendung Then
-            If Not txtVerwendung.DataTable Is Nothing And _App.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblHerkunftData_Verwendung) = True Then
+            If Not txtVerwendung.DataTable Is Nothing And _App.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Verwendung) = True Then
                 ' Datatable bleibt erhalten
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtVerwendung.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblHerkunftData_Verwendung)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtVerwendung.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Verwendung)
             Else
                 ' Filter neu aufbauen
                 FilterList.Clear()
-                FilterList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblHerkunftData_Verwendung))
+                FilterList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Verwendung))
 
                 With txtVerwendung
                     .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(
-                                              BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblHerkunftData_Verwendung, True, _BeobachtungGroupBasis.ID_Kategorie,), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblHerkunftData_Verwendung), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblHerkunftData_Verwendung), FilterList)
+                                              BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Verwendung, True, _BeobachtungGroupBasis.ID_Kategorie,), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Verwendung), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Verwendung), FilterList)
                 End With
             End If
 
-            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtVerwendung.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblHerkunftData_Verwendung, sValue) = False Then
+            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtVerwendung.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Verwendung, sValue) = False Then
                 ' Sicherstellen, dass der Wert im Datatable enthalten ist
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtVerwendung.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblHerkunftData_Verwendung, sValue)
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtVerwendung.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Verwendung, sValue)
             End If
 
             If txtVerwendung.MustRefresh Then txtVerwendung.Refresh()
@@ -273,19 +273,19 @@ Partial Public Class Gruppenbeobachtung
         ' -----------------------------------------------------------
 
         If Control Is txtToleranz Then
-            If Not txtToleranz.DataTable Is Nothing And _App.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBeobachtungData_Toleranz) = True Then
+            If Not txtToleranz.DataTable Is Nothing And _App.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Toleranz) = True Then
                 ' Datatable bleibt erhalten
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtToleranz.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBeobachtungData_Toleranz)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtToleranz.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Toleranz)
             Else
                 ' Filter neu aufbauen
                 FilterList.Clear()
-                FilterList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBeobachtungData_Toleranz))
+                FilterList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Toleranz))
 
                 With txtToleranz
                     .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(
-                                              BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBeobachtungData_Toleranz, True, _BeobachtungGroupBasis.ID_Kategorie,), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBeobachtungData_Toleranz), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBeobachtungData_Toleranz), FilterList)
+                                              BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Toleranz, True, _BeobachtungGroupBasis.ID_Kategorie,), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Toleranz), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Toleranz), FilterList)
 
                     ' Sorting is set only when the table is built; a reused table keeps whatever
                     ' order it already has.
@@ -294,9 +294,9 @@ Partial Public Class Gruppenbeobachtung
                 End With
             End If
 
-            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtToleranz.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBeobachtungData_Toleranz, sValue) = False Then
+            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtToleranz.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Toleranz, sValue) = False Then
                 ' Sicherstellen, dass der Wert im Datatable enthalten ist
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtToleranz.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBeobachtungData_Toleranz, sValue)
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtToleranz.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Toleranz, sValue)
             End If
 
             If txtToleranz.MustRefresh Then txtToleranz.Refresh()
@@ -306,25 +306,25 @@ Partial Public Class Gruppenbeobachtung
         ' -----------------------------------------------------------
 
         If Control Is txtRegion Then
-            If Not txtRegion.DataTable Is Nothing And _App.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBeobachtungData_Region) = True Then
+            If Not txtRegion.DataTable Is Nothing And _App.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Region) = True Then
                 ' Datatable bleibt erhalten, da sich die Filter nicht ändern
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtRegion.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBeobachtungData_Region)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtRegion.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Region)
             Else
                 ' Filter neu aufbauen
                 FilterList.Clear()
-                FilterList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBeobachtungData_Region))
+                FilterList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Region))
 
                 With txtRegion
                     .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(
-                                              BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBeobachtungData_Region, True, _BeobachtungGroupBasis.ID_Kategorie,), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBeobachtungData_Region), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBeobachtungData_Region), FilterList)
+                                              BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Region, True, _BeobachtungGroupBasis.ID_Kategorie,), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Region), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Region), FilterList)
                 End With
             End If
 
-            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtRegion.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBeobachtungData_Region, sValue) = False Then
+            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtRegion.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Region, sValue) = False Then
                 ' Sicherstellen, dass der Wert im Datatable enthalten ist
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtRegion.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBeobachtungData_Region, sValue)
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtRegion.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Region, sValue)
             End If
 
             If txtRegion.MustRefresh Then txtRegion.Refresh()
@@ -334,25 +334,25 @@ Partial Public Class Gruppenbeobachtung
         ' -----------------------------------------------------------
 
         If Control Is txtBiotop Then
-            If Not txtBiotop.DataTable Is Nothing And _App.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBeobachtungData_Biotop) = True Then
+            If Not txtBiotop.DataTable Is Nothing And _App.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Biotop) = True Then
                 ' Datatable bleibt erhalten
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtBiotop.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBeobachtungData_Biotop)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtBiotop.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Biotop)
             Else
                 ' Filter neu aufbauen
                 FilterList.Clear()
-                FilterList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBeobachtungData_Biotop))
+                FilterList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Biotop))
 
                 With txtBiotop
                     .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(
-                                              BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBeobachtungData_Biotop, True, _BeobachtungGroupBasis.ID_Kategorie,), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBeobachtungData_Biotop), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBeobachtungData_Biotop), FilterList)
+                                              BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Biotop, True, _BeobachtungGroupBasis.ID_Kategorie,), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Biotop), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Biotop), FilterList)
                 End With
             End If
 
-            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBiotop.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBeobachtungData_Biotop, sValue) = False Then
+            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBiotop.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Biotop, sValue) = False Then
                 ' Sicherstellen, dass der Wert im Datatable enthalten ist
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtBiotop.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBeobachtungData_Biotop, sValue)
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtBiotop.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Biotop, sValue)
             End If
 
             If txtBiotop.MustRefresh Then txtBiotop.Refresh()

@@ -59,7 +59,7 @@ Public Class frmShowPDF
     ''' The form must already be visible before a document is passed in, otherwise this throws. Only
     ''' the file name overload skips this check.
     ''' </summary>
-    Public Sub LoadDocument(PDFDocument As PdfDocument)
+    Public Sub LoadDocument(PDFDocument As Syncfusion.Pdf.PdfDocument)
         If Me.Visible = False Then
             Throw New Exception("Das Anzeigeformular muss zunächst angezeigt werden.")
         End If
