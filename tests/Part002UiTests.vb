@@ -65,6 +65,9 @@ Public Class Part002UiTests
         End Using
         App.Database.ConnectDataBaseConnectionString("Provider=NPGSQL;" & Cs, ErrorMsg, False, True, True)
         Assert.True(App.Database.Version.UpdateDataBase(False, ErrorMsg, False), ErrorMsg)
+        ' The letter and import folders the user has chosen (the default lies under the Windows public documents).
+        App.System.BirdBase_BasisFolder_Briefe = IO.Path.GetTempPath()
+        App.System.BirdBase_BasisFolder_Importe = IO.Path.GetTempPath()
 
         Using Page As New ctlBirdBase(App)
             Page.LoadData()

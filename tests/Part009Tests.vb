@@ -123,4 +123,25 @@ Public Class Part009Tests
             Assert.Equal({"Teich", "Wiese"}, Grid.Table.Records.Cast(Of Syncfusion.Grouping.Record).Select(Function(x) CStr(x.Item("Ortsbezeichnung"))).OrderBy(Function(x) x).ToArray)
         End Using
     End Sub
+
+    ' Job: in bird-area mode (N2000_SPA) the FFH place list offers only the SPA sites (place type 44) of the chosen species.
+    <Fact>
+    Public Sub FFHListOrte_SpaMode_ListsOnlySpaSitesOfSpecies()
+        Dim Cs As String = Nothing
+        Dim App = NewSession(Cs)
+        Dim Spa = Guid.NewGuid
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            For Each r In {({Spa, 5, 44, "Vogelschutzgebiet"}), ({Guid.NewGuid, 5, 12, "FFH-Gebiet"}), ({Guid.NewGuid, 7, 44, "Anderer Vogel"})}
+                Using cmd As New NpgsqlCommand("INSERT INTO tblGeometrie (GUID_Ort, Ortsbezeichnung, Flag_Deleted, ID_Verwendung, ID_Art_FFH_BfN) VALUES (@o, @n, 0, 0, @a); INSERT INTO tblGeometrieOrtstypen (GUID_Ort, ID_Ortstyp) VALUES (@o, @t)", c)
+                    cmd.Parameters.AddWithValue("o", r(0)) : cmd.Parameters.AddWithValue("a", r(1)) : cmd.Parameters.AddWithValue("t", r(2)) : cmd.Parameters.AddWithValue("n", r(3))
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+        Using L As New FFH_List_Orte With {.Application = App, .Mode = clsEnums.eFFHMode.N2000_SPA, .FFH_IDArt = 5}
+            L.ReloadData()
+            Assert.Equal({Spa.ToString.ToUpper}, L.Items.Select(Function(x) x.Trim("{"c, "}"c).ToUpper).ToArray)
+        End Using
+    End Sub
 End Class

@@ -38,6 +38,7 @@ Namespace DevExpress.XtraLayout
 
     Partial Public Class LayoutControlOptionsItemText
         Public Property TextAlignMode As TextAlignMode = TextAlignMode.AlignInLayoutControl
+        Public Property TextToControlDistance As Integer = 5
     End Class
 
     ''' <summary>Brings an item's control into the visible part of its layout control.</summary>

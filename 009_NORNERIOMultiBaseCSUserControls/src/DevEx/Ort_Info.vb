@@ -88,8 +88,8 @@ Public Class Ort_Info
 
         '-- Icons einrichten
         With _App.NetObjects.RessourcenFiles
-            Kopfschaltflaechen.Knopf(Root, cKnopf_EditOrt).ImageOptions.Image = .GetImage(RessourcenFiles.eIcons16.Pencil)
-            Kopfschaltflaechen.Knopf(Root, cKnopf_Close).ImageOptions.Image = .GetImage(RessourcenFiles.eIcons16.Close)
+            Kopfschaltflaechen.Knopf(Root, cKnopf_EditOrt).ImageOptions.Image = .GetImage(Standard.RessourcenFiles.eIcons16.Pencil)
+            Kopfschaltflaechen.Knopf(Root, cKnopf_Close).ImageOptions.Image = .GetImage(Standard.RessourcenFiles.eIcons16.Close)
         End With
 
         '-- Propertygrid einblenden
@@ -288,7 +288,7 @@ Public Class Ort_Info
                 Dim lstData = _Ort.FFHData
                 If lstData.Count > 0 Then
                     For Each oFFHItem In lstData
-                        Dim oRow = PropertyGridEx.AddRow(oFFHItem.Bezeichnung.ToString, oFFHItem.Jahr.ToString & " (" & oFFHItem.Anzahl.ToString & ")", ePropertyGridEditor.CmdButton, True, "FFH-Monitoring", "", True)
+                        Dim oRow = PropertyGridEx.AddRow(oFFHItem.Bezeichnung.ToString, oFFHItem.Jahr.ToString & " (" & oFFHItem.Anzahl.ToString & ")", ePropertyGridEditor.Button, True, "FFH-Monitoring", "", True)
                         ' This tag is the only link from a clicked row to its monitoring data, in
                         ' the order Jahr|ID_Art|ID_LRT. FFHDatenOeffnen reads it by position.
                         oRow.Tag = oFFHItem.Jahr & "|" & oFFHItem.ID_Art & "|" & oFFHItem.ID_LRT

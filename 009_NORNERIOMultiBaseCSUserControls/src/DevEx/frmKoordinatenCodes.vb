@@ -198,7 +198,7 @@ Namespace DevEx
                     Dim dLaenge As Double
                     Dim dBreite As Double
 
-                    If (clsFunctions.String2Dezimalgrad(txtWert.Value.Trim, dLaenge, dBreite) = False) Then
+                    If (Standard.GIS.clsFunctions.String2Dezimalgrad(txtWert.Value.Trim, dLaenge, dBreite) = False) Then
                         Return False
                     Else
                         _xWGS84 = dLaenge
@@ -281,7 +281,7 @@ Namespace DevEx
 
         Private Sub RefreshCode()
             Dim mc As String = ""
-            Dim muster As clsFunctions.udtMapCode
+            Dim muster As Standard.GIS.clsFunctions.udtMapCode
 
             ' 0/0 is treated as "no coordinate yet", so the value box is emptied instead of
             ' encoding that point.
