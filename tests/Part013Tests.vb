@@ -43,4 +43,68 @@ Public Class Part013Tests
         End Using
     End Sub
 
+    Private Const cProducts As String = "Software\melrevik GmbH\UpdateManager"
+
+    ''' <summary>Shows frmMain as the program does and pumps messages until done() holds or the time runs out.
+    ''' Mono's DataGridView makes no column for the Byte() icon column "Img" that FillDataGridView formats, so the test gives it one.</summary>
+    Private Shared Function ShowUntil(done As Func(Of DataGridView, Boolean)) As Boolean
+        Using f As New UpdateManager.frmMain
+            Dim grid = CType(f.Controls.Find("DataGridView", True)(0), DataGridView)
+            grid.Columns.Add(New DataGridViewTextBoxColumn With {.Name = "Img"})
+            f.Show()
+            Dim until = DateTime.Now.AddSeconds(30)
+            While DateTime.Now < until
+                Application.DoEvents()
+                If done(grid) Then Return True
+                Threading.Thread.Sleep(50)
+            End While
+            Return False
+        End Using
+    End Function
+
+    Private Shared Function GridRow(grid As DataGridView, app As String) As DataGridViewRow
+        For Each r As DataGridViewRow In grid.Rows
+            If CStr(r.Cells("Application").Value) = app Then Return r
+        Next
+        Return Nothing
+    End Function
+
+    <Fact>
+    Public Sub Start_ListsInstalledProductsFromRegistry()
+        Dim app = "testlist" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Environment.SetEnvironmentVariable("PUBLIC", Path.Combine(Path.GetTempPath(), "pub_" & Guid.NewGuid().ToString("N")))
+        SetSetting("WebCheckUrl", "http://localhost:1/")
+        Using k = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(cProducts & "\" & app)
+            k.SetValue("VersionMSI", "3.4.5.6")
+        End Using
+        Try
+            Dim version As String = Nothing
+            Assert.True(ShowUntil(Function(g)
+                                      Dim r = GridRow(g, app)
+                                      If r IsNot Nothing Then version = CStr(r.Cells("VersionLocal").Value)
+                                      Return r IsNot Nothing
+                                  End Function))
+            Assert.Equal("3.4.5.6", version)
+        Finally
+            Microsoft.Win32.Registry.LocalMachine.DeleteSubKeyTree(cProducts & "\" & app)
+            Using k = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(cProducts)
+                If k.SubKeyCount = 0 Then Microsoft.Win32.Registry.LocalMachine.DeleteSubKeyTree("Software\melrevik GmbH")
+            End Using
+        End Try
+    End Sub
+
+    ''' <summary>-h: frmMain reads it from the process's own command line (My.Application.CommandLineArgs), which a test cannot set;
+    ''' so this takes the path it selects (_InTray): the window shown at start is hidden on Load.</summary>
+    <Fact>
+    Public Sub StartWithH_HidesWindowInTray()
+        Environment.SetEnvironmentVariable("PUBLIC", Path.Combine(Path.GetTempPath(), "pub_" & Guid.NewGuid().ToString("N")))
+        Dim bf = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Using f As New UpdateManager.frmMain
+            Assert.True(f.Visible)
+            GetType(UpdateManager.frmMain).GetField("_InTray", bf).SetValue(f, True)
+            GetType(UpdateManager.frmMain).GetMethod("frmMain_Load", bf).Invoke(f, {f, EventArgs.Empty})
+            Assert.False(f.Visible)
+        End Using
+    End Sub
+
 End Class
