@@ -45,12 +45,10 @@ Public Class Part013Tests
 
     Private Const cProducts As String = "Software\melrevik GmbH\UpdateManager"
 
-    ''' <summary>Shows frmMain as the program does and pumps messages until done() holds or the time runs out.
-    ''' Mono's DataGridView makes no column for the Byte() icon column "Img" that FillDataGridView formats, so the test gives it one.</summary>
+    ''' <summary>Shows frmMain as the program does and pumps messages until done() holds or the time runs out.</summary>
     Private Shared Function ShowUntil(done As Func(Of DataGridView, Boolean)) As Boolean
         Using f As New UpdateManager.frmMain
             Dim grid = CType(f.Controls.Find("DataGridView", True)(0), DataGridView)
-            grid.Columns.Add(New DataGridViewTextBoxColumn With {.Name = "Img"})
             f.Show()
             Dim until = DateTime.Now.AddSeconds(30)
             While DateTime.Now < until
@@ -86,11 +84,39 @@ Public Class Part013Tests
                                   End Function))
             Assert.Equal("3.4.5.6", version)
         Finally
-            Microsoft.Win32.Registry.LocalMachine.DeleteSubKeyTree(cProducts & "\" & app)
-            Using k = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(cProducts)
-                If k.SubKeyCount = 0 Then Microsoft.Win32.Registry.LocalMachine.DeleteSubKeyTree("Software\melrevik GmbH")
-            End Using
+            RemoveProduct(app)
         End Try
+    End Sub
+
+    Private Shared Sub RemoveProduct(app As String)
+        Microsoft.Win32.Registry.LocalMachine.DeleteSubKeyTree(cProducts & "\" & app)
+        Using k = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(cProducts)
+            If k.SubKeyCount = 0 Then Microsoft.Win32.Registry.LocalMachine.DeleteSubKeyTree("Software\melrevik GmbH")
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Start_DownloadsAndUnzipsNewerVersion()
+        Dim app = "testdl" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim pub = Path.Combine(Path.GetTempPath(), "pub_" & Guid.NewGuid().ToString("N"))
+        Environment.SetEnvironmentVariable("PUBLIC", pub)
+        Using server As New UpdateServiceStandIn.UpdateServer(NewUpdateFolder(app, "1.2.0.0"))
+            server.Start()
+            SetSetting("_melrevik_Update_Manager_de_3_4_u_service_SWUpdate", server.ServiceUrl)
+            SetSetting("WebCheckUrl", "http://localhost:" & server.HttpPort & "/")
+            Using k = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(cProducts & "\" & app)
+                k.SetValue("VersionMSI", "1.0.0.0")
+            End Using
+            Try
+                Dim dir = Path.Combine(pub, "Documents", "melrevik GmbH", "Updates", app)
+                Assert.True(ShowUntil(Function(g) File.Exists(Path.Combine(dir, "setup.exe")) AndAlso File.Exists(Path.Combine(dir, "UPDATEVERSION")) AndAlso
+                                                  New FileInfo(Path.Combine(dir, "UPDATEVERSION")).Length > 0))
+                Assert.Equal("setup 1.2.0.0", File.ReadAllText(Path.Combine(dir, "setup.exe")))
+                Assert.Equal("1.2.0.0", File.ReadAllText(Path.Combine(dir, "UPDATEVERSION")))
+            Finally
+                RemoveProduct(app)
+            End Try
+        End Using
     End Sub
 
     ''' <summary>-h: frmMain reads it from the process's own command line (My.Application.CommandLineArgs), which a test cannot set;

@@ -220,6 +220,23 @@ Public Class Part027Tests
         End Try
     End Sub
 
+    ' Job: proxy settings; they are kept in the licence row, so without a licence what the dialog takes is not stored.
+    <Fact>
+    Public Sub ProxySettings_AreNotStoredWithoutLicence()
+        NewLicDbWithStructure()
+        Using frm = OpenWithLicDb()
+            Using a As New Answers(Sub(f)
+                                       CType(f, NORNERIO.Standard.Components.Forms.frmProxy).Proxy_Adresse = "localhost"
+                                       ClickOK(f)
+                                   End Sub)
+                Button(frm, clsEnums.eMenuConstants.cMenu_ProxySettings).PerformClick()
+                Assert.Equal(0, a.Left)
+                Assert.StartsWith("frmProxy", a.Seen(0))
+            End Using
+            Assert.Equal("", LicDatabase(frm).Proxy.URL)
+        End Using
+    End Sub
+
     ' Job: refresh the licence from the licence server; the local stand-in refuses.
     <Fact>
     Public Sub RefreshLicence_IsRefusedByTheServer()

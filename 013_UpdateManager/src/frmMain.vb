@@ -35,28 +35,32 @@ Public Class frmMain
         InProgressWithMessages = 7
     End Enum
 
+    Private Shared ReadOnly _LogLock As New Object
+
     Public Sub LogData(ByVal LogText As String)
-        'Schreiben in das Logfile
-        Dim uFile = _BasisPath & "\melrevik GmbH\UpdateManager\UpdateManager.log"
+        SyncLock _LogLock
+            'Schreiben in das Logfile
+            Dim uFile = _BasisPath & "\melrevik GmbH\UpdateManager\UpdateManager.log"
 
-        If Not IO.Directory.Exists(IO.Path.GetDirectoryName(uFile)) Then
-            IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(uFile))
-        End If
+            If Not IO.Directory.Exists(IO.Path.GetDirectoryName(uFile)) Then
+                IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(uFile))
+            End If
 
-        If IO.File.Exists(uFile) Then
-            Dim fInfo As New FileInfo(uFile)
-            If fInfo.Length > 1000000 Then IO.File.Delete(uFile)
+            If IO.File.Exists(uFile) Then
+                Dim fInfo As New FileInfo(uFile)
+                If fInfo.Length > 1000000 Then IO.File.Delete(uFile)
 
-            Dim fs As New FileStream(uFile, FileMode.Append)
-            Dim Data As Byte() = New UTF8Encoding().GetBytes(Now.ToString & ": " & LogText & vbCrLf)
-            fs.Write(Data, 0, Data.Length)
-            fs.Close()
-        Else
-            Dim fs As New FileStream(uFile, FileMode.OpenOrCreate)
-            Dim Data As Byte() = New UTF8Encoding().GetBytes(Now.ToString & ": " & LogText & vbCrLf)
-            fs.Write(Data, 0, Data.Length)
-            fs.Close()
-        End If
+                Dim fs As New FileStream(uFile, FileMode.Append)
+                Dim Data As Byte() = New UTF8Encoding().GetBytes(Now.ToString & ": " & LogText & vbCrLf)
+                fs.Write(Data, 0, Data.Length)
+                fs.Close()
+            Else
+                Dim fs As New FileStream(uFile, FileMode.OpenOrCreate)
+                Dim Data As Byte() = New UTF8Encoding().GetBytes(Now.ToString & ": " & LogText & vbCrLf)
+                fs.Write(Data, 0, Data.Length)
+                fs.Close()
+            End If
+        End SyncLock
     End Sub
 
     Public Sub New()
@@ -536,6 +540,8 @@ Public Class frmMain
         End If
 
         With DataGridView
+            ' Mono generates no column for Byte() data; .NET makes this image column itself.
+            If Not .Columns.Contains("Img") Then .Columns.Add(New DataGridViewImageColumn With {.Name = "Img", .DataPropertyName = "Img"})
             .DataSource = DTable
             .ScrollBars = ScrollBars.Vertical
             .Columns("Img").FillWeight = 5
