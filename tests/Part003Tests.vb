@@ -24,7 +24,7 @@ Public Class Part003Tests
     ''' Starts the program as an administrator sets it up: the standard database in the program folder's
     ''' MultiBaseCS_Admin.ini, splash and connection dialog switched off by the AdminConfig flags (HKLM Software\MultiBaseCS).
     ''' </summary>
-    Private Shared Function Start(Cs As String) As frmMain
+    Private Shared Function Start(Cs As String, Optional Steps As DialogSteps = Nothing) As frmMain
         Dim Folder = IO.Path.Combine(IO.Path.GetTempPath, "mbcs_start_" & Guid.NewGuid.ToString("N").Substring(0, 8))
         IO.Directory.CreateDirectory(Folder)
         IO.File.WriteAllText(IO.Path.Combine(Folder, "MultiBaseCS_Admin.ini"), "[Default]" & vbCrLf & "Verbindung Datenbank=Provider=NPGSQL;" & Cs & vbCrLf)
@@ -33,6 +33,7 @@ Public Class Part003Tests
             Dim Saved = Flags.Select(Function(f) Key.GetValue(f)).ToList
             Try
                 For Each f In Flags : Key.SetValue(f, "True") : Next
+                If Steps IsNot Nothing Then Key.SetValue("NoDataBaseConnectionDialog", "False")
                 Dim App As New clsApplication
                 App.Version.AppPath = Folder
                 Return clsStart.StartSession(App)
@@ -106,4 +107,225 @@ Public Class Part003Tests
             Main.Dispose()
         End Try
     End Sub
+
+    ''' <summary>Answers the modal windows that open while it runs, one step each, in turn; any further one is closed.</summary>
+    Private Class DialogSteps
+        Implements IDisposable
+        Private ReadOnly _Timer As New Timer With {.Interval = 200}
+        Private ReadOnly _Steps As New Queue(Of Action(Of Form))
+        Private ReadOnly _Done As New HashSet(Of Form)
+        Public ReadOnly Seen As New List(Of String)
+        Public Sub New(ParamArray Steps() As Action(Of Form))
+            For Each s In Steps : _Steps.Enqueue(s) : Next
+            AddHandler _Timer.Tick, Sub()
+                                        Dim f = System.Windows.Forms.Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible AndAlso Not _Done.Contains(x))
+                                        If f Is Nothing Then Return
+                                        _Done.Add(f)
+                                        Seen.Add(f.GetType.Name & ": " & f.Text & " | " & AllText(f))
+                                        If _Steps.Count = 0 Then f.Close() Else _Steps.Dequeue()(f)
+                                    End Sub
+            _Timer.Start()
+        End Sub
+        Public Sub Dispose() Implements IDisposable.Dispose
+            _Timer.Dispose()
+        End Sub
+    End Class
+
+    Private Shared Function AllText(c As Control) As String
+        Return String.Join(" | ", c.Controls.Cast(Of Control).Select(Function(x) x.Text & " " & AllText(x)))
+    End Function
+
+    ''' <summary>The OK of a dialog's footer, also while the dialog is not shown.</summary>
+    Private Shared Sub ClickOK(Owner As Object)
+        Dim Footer = Field(Owner, "FormFooter")
+        Footer.GetType.GetMethod("cmdOK_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Footer, {Nothing, EventArgs.Empty})
+    End Sub
+
+    Private Shared Function Field(Owner As Object, Name As String) As Object
+        Return Owner.GetType.GetProperty(Name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).GetValue(Owner)
+    End Function
+
+    ' Job: in the connection dialog the user chooses the PostgreSQL database that the INI file lists, and the program connects to it.
+    <Fact>
+    Public Sub Connection_ChoosingPostgreSqlEntry_ConnectsThatDatabase()
+        Dim Cs = NewDatabase()
+        Dim Db = New NpgsqlConnectionStringBuilder(Cs).Database
+        Using Steps As New DialogSteps(Sub(f)
+                                           Dim frm = CType(f, NORNERIO.MultiBaseCS.Forms.DevEx.frmConnection)
+                                           Field(frm, "rgConnectionType").SelectedIndex = 0
+                                           Dim Lookup = Field(frm, "txtConnectionFilter")
+                                           Lookup.EditValue = CType(Lookup.Properties.DataSource, DataTable).Select("DisplayMember = 'Standard Datenbank (INI-Datei)'")(0)("ValueMember")
+                                           Field(frm, "cmdOK").PerformClick()
+                                       End Sub)
+            Dim Main = Start(Cs, Steps)
+            Assert.NotNull(Main)
+            Try
+                Assert.StartsWith("frmConnection", Steps.Seen(0))
+                Assert.Equal(Db, Main.Application.Database.OLEDBConnection.Database)
+                Assert.True(Main.Application.NetObjects.Access.ExistTable(Main.Application.Database.OLEDBConnection, "tblArten", Nothing, False))
+            Finally
+                Main.Dispose()
+            End Try
+        End Using
+    End Sub
+
+    ' Job: frmLogin refuses a database user's wrong password (with a message, the dialog stays) and logs the user in with the right one.
+    <Fact>
+    Public Sub Login_DatabaseUser_WrongPasswordRefused_RightPasswordLogsIn()
+        Dim Main = Start(NewDatabase())
+        Try
+            Dim App = Main.Application
+            App.User.CreateAdmin(False)
+            Using frm As New NORNERIO.MultiBaseCS.Forms.DevEx.frmLogin, Steps As New DialogSteps
+                frm.Application = App
+                frm.Show()
+                System.Windows.Forms.Application.DoEvents()
+                Field(frm, "cboUserName").Value = "Admin"
+                Field(frm, "txtPassword").Value = "falsch"
+                Dim OK = CType(Field(Field(frm, "FormFooter"), "AcceptButton"), IButtonControl)
+                OK.PerformClick()
+                Assert.Single(Steps.Seen)
+                Assert.Equal("", App.User.Login.Trim)
+                Assert.True(frm.Visible)
+                Field(frm, "txtPassword").Value = "admin"
+                OK.PerformClick()
+                Assert.Single(Steps.Seen)
+                Assert.Equal("Admin", App.User.Login)
+                Assert.Equal(DialogResult.OK, frm.DialogResult)
+            End Using
+        Finally
+            Main.Dispose()
+        End Try
+    End Sub
+
+    ' Job: frmEditIniFile adds a connection item through its item dialog and saves it into the INI file.
+    <Fact>
+    Public Sub EditIniFile_AddConnectionItem_SavesItIntoIniFile()
+        Dim App As New clsApplication
+        Dim IniFile = App.Version.INIFile_Folder_CommonDocuments & "MultiBaseCS.ini"
+        Dim Saved As String = If(IO.File.Exists(IniFile), IO.File.ReadAllText(IniFile), Nothing)
+        Try
+            Using frm As New NORNERIO.MultiBaseCS.Forms.DevEx.frmEditIniFile(App),
+                  Steps As New DialogSteps(Sub(f)
+                                               Dim Item = CType(f, NORNERIO.MultiBaseCS.Forms.DevEx.frmEditIniFileConnectionItem)
+                                               Item.ConnectionItem_Caption = "Testdatenbank"
+                                               Item.ConnectionItem_ConnectionString = "Provider=NPGSQL;Host=127.0.0.1;Database=mbcs_item"
+                                               CType(Field(Field(f, "FormFooter"), "AcceptButton"), IButtonControl).PerformClick()
+                                           End Sub)
+                frm.Show()
+                System.Windows.Forms.Application.DoEvents()
+                Dim Group = Field(frm, "grpDatenbanken")
+                Group.PerformButtonClick(CType(Group.CustomHeaderButtons, IEnumerable).Cast(Of Object).First(Function(b) CStr(b.Tag) = "DatenbankHinzufuegen"))
+                CType(Field(Field(frm, "FormFooter"), "AcceptButton"), IButtonControl).PerformClick()
+                Assert.StartsWith("frmEditIniFileConnectionItem", Steps.Seen(0))
+                Assert.Equal(2, Steps.Seen.Count)
+                Assert.True(Steps.Seen(1).Contains("Ini-Datei ist gespeichert"), Steps.Seen(1))
+            End Using
+            Dim Lines = IO.File.ReadAllLines(IniFile)
+            Assert.Contains(Lines, Function(l) l.Replace(" ", "").EndsWith("=Testdatenbank|Provider=NPGSQL;Host=127.0.0.1;Database=mbcs_item"))
+        Finally
+            If Saved Is Nothing Then IO.File.Delete(IniFile) Else IO.File.WriteAllText(IniFile, Saved)
+            If IO.File.Exists(IniFile & ".bak") AndAlso Saved Is Nothing Then IO.File.Delete(IniFile & ".bak")
+        End Try
+    End Sub
+
+    ' Job: user management: frmEditUser refuses two different passwords, then creates the user, who can log in.
+    <Fact>
+    Public Sub EditUser_NewUser_IsStoredAndCanLogIn()
+        Dim Main = Start(NewDatabase())
+        Try
+            Dim App = Main.Application
+            Using frm As New NORNERIO.MultiBaseCS.Forms.DevEx.frmEditUser, Steps As New DialogSteps
+                frm.Application = App
+                frm.GUID_User = ""
+                Field(frm, "txtUserName").Value = "Erika Muster"
+                Field(frm, "txtLogin").Value = "erika"
+                Field(frm, "txtKennwort1").Value = "geheim"
+                Field(frm, "txtKennwort2").Value = "anders"
+                ClickOK(frm)
+                Assert.Single(Steps.Seen)
+                Field(frm, "txtKennwort2").Value = "geheim"
+                ClickOK(frm)
+                Assert.Single(Steps.Seen)
+                Assert.Equal(DialogResult.OK, frm.DialogResult)
+            End Using
+            Dim Err = ""
+            Assert.False(App.User.LoginDataBaseUser("erika", "anders", Err))
+            Assert.True(App.User.LoginDataBaseUser("erika", "geheim", Err), Err)
+            Assert.Equal("Erika Muster", App.User.UserName)
+        Finally
+            Main.Dispose()
+        End Try
+    End Sub
+
+    ' Job: the app menu dispatches "Datenbank initialisieren" to the init-database wizard (001), which opens over the main window.
+    <Fact>
+    Public Sub AppMenu_InitDataBase_OpensInitWizard()
+        Dim Main = Start(NewDatabase())
+        Dim Owner As Form = Nothing
+        Try
+            Main.Show()
+            Using Steps As New DialogSteps(Sub(f)
+                                               Owner = f.Owner
+                                               f.Close()
+                                           End Sub)
+                Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_AppMenu_InitDataBase)
+                Assert.StartsWith("frmAssiInitDataBase", Steps.Seen(0))
+            End Using
+            Assert.Same(Main, Owner)
+        Finally
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
+    ' Job: the app menu dispatches "Optionen" to the options dialog (002), which opens over the main window.
+    <Fact>
+    Public Sub AppMenu_Optionen_OpensOptionsDialog()
+        Dim Main = Start(NewDatabase())
+        Dim Owner As Form = Nothing
+        Try
+            Main.Show()
+            Using Steps As New DialogSteps(Sub(f)
+                                               Owner = f.Owner
+                                               f.Close()
+                                           End Sub)
+                Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_AppMenu_Optionen)
+                Assert.StartsWith("frmOptions", Steps.Seen(0))
+            End Using
+            Assert.Same(Main, Owner)
+        Finally
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
+    ' Job: in the plain connection dialog's filter list the user picks the INI file's PostgreSQL entry and confirms it with Enter.
+    <Fact>
+    Public Sub PlainConnection_FilterListEnter_ReturnsChosenDatabase()
+        Dim Cs = "Provider=NPGSQL;" & TestDb.ConnectionString
+        Dim Folder = IO.Path.Combine(IO.Path.GetTempPath, "mbcs_conn_" & Guid.NewGuid.ToString("N").Substring(0, 8))
+        IO.Directory.CreateDirectory(Folder)
+        IO.File.WriteAllText(IO.Path.Combine(Folder, "MultiBaseCS_Admin.ini"), "[Default]" & vbCrLf & "Verbindung Datenbank=" & Cs & vbCrLf)
+        Try
+            Dim App As New clsApplication
+            App.Version.AppPath = Folder
+            Using frm As New frmConnection(App)
+                frm.IsUseFilterTextBox = True
+                frm.Show()
+                System.Windows.Forms.Application.DoEvents()
+                Dim Filter = CType(Field(frm, "txtConnectionStringFilter"), NORNERIO.Standard.Controls.FilterTextBox)
+                Assert.True(Filter.Visible)
+                Dim Row = Filter.DataTable.Select("DisplayMember = 'Standard Datenbank (INI-Datei)'").Single
+                Filter.Value = CStr(Row("ValueMember"))
+                Dim Box = CType(Field(Filter, "txtEingabe"), Control)
+                GetType(Control).GetMethod("OnPreviewKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Box, {New PreviewKeyDownEventArgs(Keys.Enter)})
+                Assert.Equal(DialogResult.OK, frm.DialogResult)
+                Assert.Contains("Database=" & New NpgsqlConnectionStringBuilder(TestDb.ConnectionString).Database & ";", frm.ConnectionString & ";")
+            End Using
+        Finally
+            IO.Directory.Delete(Folder, True)
+        End Try
+    End Sub
+
 End Class

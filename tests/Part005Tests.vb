@@ -68,4 +68,103 @@ Public Class Part005Tests
         Assert.Equal(NORNERIO.MultiBaseCS.Interfaces.clsEnums.eImportResult.Cancel, Import.StartImport())
         Assert.Equal({"Es ist keine E-Mail-Adresse festgelegt."}, Errors.ToArray())
     End Sub
+    Private Shared Sub AddSpecies(Cs As String, ID_Art As Integer, Name As String)
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand("INSERT INTO tblArten (ID_Art, GUID_Art, SystemCode, Art_Wissenschaftlich, Art_Deutsch, ID_Kategorie) VALUES (@id, @guid, @code, @name, @name, 4)", c)
+                cmd.Parameters.AddWithValue("id", ID_Art)
+                cmd.Parameters.AddWithValue("guid", Guid.NewGuid)
+                cmd.Parameters.AddWithValue("code", "4.0.0." & ID_Art)
+                cmd.Parameters.AddWithValue("name", Name)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+    ' Job: observations of a CSV/table file are imported with species, date and WGS84 coordinates.
+    <Fact>
+    Public Sub FileImport_TableRows_BecomeObservations()
+        Dim Cs As String = ""
+        Dim App = NewSession(Cs)
+        AddSpecies(Cs, 2001, "Turdus merula")
+        Dim Table As New DataTable("Import")
+        For Each Col In {"Art", "Datum", "X", "Y", "Bemerkung"} : Table.Columns.Add(Col) : Next
+        Table.Rows.Add("Turdus merula", "2024-05-01", "13.4", "52.5", "Amsel im Garten")
+        Table.Rows.Add("Turdus merula", "2024-05-02", "13.5", "52.6", "zweite")
+        Dim Import As New clsImport_File_Beobachtungen(App) With {.ShowProgress = False, .Properties = New clsImport_File_Beobachtungen_Properties}
+        With Import.Properties
+            .Import_DataTable = Table
+            .FieldName_X = "X" : .FieldName_Y = "Y" : .Standard_ID_Toleranz = 1
+            .Standard_EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84
+            .ImportItemsWithoutCoords = True
+            .ValueMapping.Add("ID_ART|TURDUS MERULA", "2001")
+            .FieldMapping.Add("Art", New clsImportTargetField("ID_Art", NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTargetFieldType.Data_With_Reference_ID))
+            .FieldMapping.Add("Datum", New clsImportTargetField("Datum", NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTargetFieldType.Data_Date))
+            .FieldMapping.Add("Bemerkung", New clsImportTargetField("Bemerkung", NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTargetFieldType.Data_Memo))
+        End With
+        App.Database.BeginTransaction()
+        Assert.Equal(NORNERIO.MultiBaseCS.Interfaces.clsEnums.eImportResult.Successful, Import.StartImport())
+        Assert.Equal("2", CStr(App.Database.DLookup("COUNT(*)", "tblDaten", "ID_Art=2001")))
+        Assert.Equal("Amsel im Garten", App.Database.DLookup("Bemerkung", "tblDaten", "Datum='2024-05-01'"))
+        Assert.Equal(13.4, CDbl(App.Database.DLookup("xWGS84", "tblDaten", "Datum='2024-05-01'")), 4)
+    End Sub
+
+    ' Job: an observation goes into a Darwin Core archive (occurrence.txt with the scientific name and WGS84 position).
+    <Fact>
+    Public Sub DarwinCoreExport_WritesOccurrenceArchive()
+        Dim Cs As String = ""
+        Dim App = NewSession(Cs)
+        App.TestLauf = True
+        App.System.MainWindow = New Form
+        AddSpecies(Cs, 2001, "Turdus merula")
+        Dim B As New clsBeobachtung(App) With {.ID_Art = 2001, .Datum = New DateTime(2024, 5, 1), .Bemerkung = "Amsel"}
+        Assert.True(B.Store(), String.Join("; ", B.LastCanStoreErrors))
+        Execute(Cs, "UPDATE tblDaten SET xWGS84 = 13.4, yWGS84 = 52.5")
+        Dim Dir = IO.Path.Combine(IO.Path.GetTempPath(), "dwc_" & Guid.NewGuid.ToString("N"))
+        IO.Directory.CreateDirectory(Dir)
+        Dim Export As New clsExport_DarwinCore(App) With {.FileName = IO.Path.Combine(Dir, "dwc.zip"), .ShowProgress = False, .Properties = New clsExport_DarwinCore_Properties With {.MetaData_Titel = "Test", .MetaData_Nachname = "Muster"}}
+        Export.Observations.Add(B.GUID_Daten)
+        Assert.True(Export.StartExport())
+        Assert.True(Export.DoExport())
+        Dim Occurrence As String
+        Using Zip = IO.Compression.ZipFile.OpenRead(Export.FileName)
+            Using r As New IO.StreamReader(Zip.GetEntry("occurrence.txt").Open())
+                Occurrence = r.ReadToEnd()
+            End Using
+        End Using
+        IO.Directory.Delete(Dir, True)
+        Dim Lines = Occurrence.Split({vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries)
+        Assert.Equal(2, Lines.Length)
+        Assert.Contains("Turdus merula", Lines(1))
+        Assert.Contains(vbTab & "52.5" & vbTab & "13.4" & vbTab, Lines(1))
+    End Sub
+    ' Job: the point features of a shapefile are imported as observations at their WGS84 position.
+    <Fact>
+    Public Sub FileImport_ShapePoints_BecomeObservations()
+        Dim Cs As String = ""
+        Dim App = NewSession(Cs)
+        AddSpecies(Cs, 2001, "Turdus merula")
+        Dim Shape As New DotSpatial.Data.FeatureSet(DotSpatial.Data.FeatureType.Point)
+        Shape.DataTable.Columns.Add("Art", GetType(String))
+        Shape.DataTable.Columns.Add("Datum", GetType(String))
+        Dim F = Shape.AddFeature(New NetTopologySuite.Geometries.Point(12.5, 51.3))
+        F.DataRow("Art") = "Turdus merula" : F.DataRow("Datum") = "2024-06-01"
+        Dim FileName = IO.Path.Combine(IO.Path.GetTempPath(), "pts_" & Guid.NewGuid.ToString("N") & ".shp")
+        Shape.SaveAs(FileName, True)
+        Dim Opened = CType(DotSpatial.Data.FeatureSet.Open(FileName), DotSpatial.Data.FeatureSet)
+        Dim Import As New clsImport_File_Beobachtungen(App) With {.ShowProgress = False, .Properties = New clsImport_File_Beobachtungen_Properties}
+        With Import.Properties
+            .Import_Features = Opened.Features
+            .Import_DataTable = Opened.DataTable
+            .Standard_ID_Toleranz = 1
+            .ValueMapping.Add("ID_ART|TURDUS MERULA", "2001")
+            .FieldMapping.Add("Art", New clsImportTargetField("ID_Art", NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTargetFieldType.Data_With_Reference_ID))
+            .FieldMapping.Add("Datum", New clsImportTargetField("Datum", NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTargetFieldType.Data_Date))
+        End With
+        App.Database.BeginTransaction()
+        Assert.Equal(NORNERIO.MultiBaseCS.Interfaces.clsEnums.eImportResult.Successful, Import.StartImport())
+        Assert.Equal(1, Import.ImportStat.NumImported)
+        Assert.Equal(12.5, CDbl(App.Database.DLookup("xWGS84", "tblDaten", "ID_Art=2001")), 4)
+        Assert.Equal(51.3, CDbl(App.Database.DLookup("yWGS84", "tblDaten", "ID_Art=2001")), 4)
+    End Sub
 End Class

@@ -144,4 +144,243 @@ Public Class Part009Tests
             Assert.Equal({Spa.ToString.ToUpper}, L.Items.Select(Function(x) x.Trim("{"c, "}"c).ToUpper).ToArray)
         End Using
     End Sub
+    Private Shared Function NewPlace(Cs As String, Name As String) As Guid
+        Dim Ort = Guid.NewGuid
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand("INSERT INTO tblGeometrie (GUID_Ort, Ortsbezeichnung, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp) VALUES (@o, @n, 0, 0, 0, 1)", c)
+                cmd.Parameters.AddWithValue("o", Ort) : cmd.Parameters.AddWithValue("n", Name) : cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        Return Ort
+    End Function
+
+    ' Job: on the beaver add-in page a place detail is edited (frmEditOrtDetail); the page then shows the stored value.
+    <Fact>
+    Public Sub ZusatzmoduleDetailsBiber_EditedDetail_IsStoredAndShown()
+        Dim Cs As String = Nothing
+        Dim App = NewSession(Cs)
+        Dim Ort = NewPlace(Cs, "Biberburg")
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand("DELETE FROM tblGeometrieZusatzinfo WHERE ID_Zusatzinfo = 20; INSERT INTO tblGeometrieZusatzinfo (ID_Zusatzinfo, Kategorie, Kriterium, ID_Datentyp, Flag_Visible) VALUES (20, 'Biber', 'Dammhöhe', 1, 1)", c)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        Using E As New frmEditOrtDetail With {.Application = App, .ID_Zusatzinfo = 20}
+            E.Add_GUID_Ort(Ort.ToString)
+            E.RefreshForm()
+            E.Wert = "1,2 m"
+            Assert.True(E.Store())
+        End Using
+        Using F As New Form, D As New Zusatzmodule_Details_Biber
+            F.Controls.Add(D)
+            D.Application = App
+            D.GUID_Ort = Ort.ToString
+            D.RefreshData()
+            Dim Values As New Dictionary(Of String, Object)
+            For Each P As Object In CObj(D.Controls.Find("PropertyGridEx", True)(0)).Items
+                Values(CStr(P.Name)) = P.Value
+            Next
+            Assert.Equal("1,2 m", Values("Dammhöhe"))
+        End Using
+    End Sub
+
+    ' Job: the add-in journal of a place lists its measures (Maßnahmen) only, not its conflicts.
+    <Fact>
+    Public Sub ZusatzmoduleJournal_ListsMeasuresOfPlace()
+        Dim Cs As String = Nothing
+        Dim App = NewSession(Cs)
+        Dim Ort = NewPlace(Cs, "Teich")
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            For Each r In {({3, "Schilf mähen"}), ({3, "Zaun bauen"}), ({2, "Angler"})}
+                Using cmd As New NpgsqlCommand("INSERT INTO tblGeometrieJournal (GUID_GeometrieJournal, GUID_Ort, ID_JournalTyp, Datum, Beschreibung) VALUES (@j, @o, @t, @d, @b)", c)
+                    cmd.Parameters.AddWithValue("j", Guid.NewGuid) : cmd.Parameters.AddWithValue("o", Ort) : cmd.Parameters.AddWithValue("t", r(0))
+                    cmd.Parameters.AddWithValue("d", Date.Today) : cmd.Parameters.AddWithValue("b", r(1))
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+        Using F As New Form, J As New Zusatzmodule_Journal With {.Dock = DockStyle.Fill}
+            F.Controls.Add(J)
+            J.Application = App
+            J.ID_JournalTyp = clsEnums.eOrtJournalType.Massnahme
+            J.GUID_Ort = Ort.ToString
+            F.Show()
+            J.FillGrid(True)
+            Dim Grid = CType(J.Controls.Find("GridGroupingControl", True)(0), NORNERIO.Standard.Controls.GridGroupingEx)
+            Assert.Equal({"Schilf mähen", "Zaun bauen"}, Grid.Table.Records.Cast(Of Syncfusion.Grouping.Record).Select(Function(x) CStr(x.Item("Beschreibung"))).OrderBy(Function(x) x).ToArray)
+        End Using
+    End Sub
+
+    ' Job: a correction entry (Korrektureintrag) is added to a selected observation and stored in the project database.
+    <Fact>
+    Public Sub EditKorrekturElement_StoresEntryForObservation()
+        Dim Cs As String = Nothing
+        Dim App = NewSession(Cs)
+        Dim Daten = Guid.NewGuid
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand("INSERT INTO tblDaten (GUID_Daten) VALUES (@g)", c)
+                cmd.Parameters.AddWithValue("g", Daten) : cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        Using F As New frmEditKorrekturElement
+            F.Application = App
+            F.GUIDs_Daten = New List(Of String) From {Daten.ToString}
+            CObj(F.Controls.Find("txtKorrekturInfo", True)(0)).Value = "Art prüfen"
+            Assert.True(CBool(GetType(frmEditKorrekturElement).GetMethod("Store", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, Nothing)))
+        End Using
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand("SELECT KorrekturInfo FROM tblKorrekturElemente WHERE GUID_Daten = @g", c)
+                cmd.Parameters.AddWithValue("g", Daten)
+                Assert.Equal("Art prüfen", CStr(cmd.ExecuteScalar))
+            End Using
+        End Using
+    End Sub
+
+    ' Job: the correction list (Korrekturelemente module) lists the project's correction entries and filters them by status.
+    <Fact>
+    Public Sub KorrekturElementeList_FiltersByStatus()
+        Dim Cs As String = Nothing
+        Dim App = NewSession(Cs)
+        Dim Daten = Guid.NewGuid
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand("INSERT INTO tblDaten (GUID_Daten) VALUES (@g)", c)
+                cmd.Parameters.AddWithValue("g", Daten) : cmd.ExecuteNonQuery()
+            End Using
+            For Each r In {({0, "Art prüfen"}), ({2, "Datum korrigiert"})}
+                Using cmd As New NpgsqlCommand("INSERT INTO tblKorrekturElemente (GUID_KorrekturElement, GUID_Daten, ID_Status, KorrekturInfo, ID_Owner) VALUES (@k, @g, @s, @i, 0)", c)
+                    cmd.Parameters.AddWithValue("k", Guid.NewGuid) : cmd.Parameters.AddWithValue("g", Daten)
+                    cmd.Parameters.AddWithValue("s", r(0)) : cmd.Parameters.AddWithValue("i", r(1))
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+        Using F As New Form, L As New KorrekturElemente_List With {.Dock = DockStyle.Fill}
+            F.Controls.Add(L)
+            L.Application = App
+            F.Show()
+            L.FillGrid(True)
+            Assert.Equal(2, L.NumRows)
+            L.Filter_Status_Set(clsEnums.eKorrekturElementStatus.Offen)
+            Assert.Equal(1, L.NumRows)
+        End Using
+    End Sub
+
+    ' Job: the correction panel of a place shows its open entries; closed ones only when asked for.
+    <Fact>
+    Public Sub KorrekturElemente_PlacePanel_HidesClosedEntries()
+        Dim Cs As String = Nothing
+        Dim App = NewSession(Cs)
+        Dim Ort = NewPlace(Cs, "Moor")
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            For Each r In {({0, "Grenze prüfen"}), ({2, "Name korrigiert"})}
+                Using cmd As New NpgsqlCommand("INSERT INTO tblKorrekturElemente (GUID_KorrekturElement, GUID_Ort, ID_Status, KorrekturInfo, ID_Owner) VALUES (@k, @o, @s, @i, 0)", c)
+                    cmd.Parameters.AddWithValue("k", Guid.NewGuid) : cmd.Parameters.AddWithValue("o", Ort)
+                    cmd.Parameters.AddWithValue("s", r(0)) : cmd.Parameters.AddWithValue("i", r(1))
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+        Using F As New Form, K As New KorrekturElemente With {.Dock = DockStyle.Fill}
+            F.Controls.Add(K)
+            K.Application = App
+            K.Ort = New clsOrt(App, Ort.ToString, False)
+            F.Show()
+            K.IsShowClosedItems = False
+            Dim Grid = CType(K.Controls.Find("GridGroupingControl", True)(0), NORNERIO.Standard.Controls.GridGroupingEx)
+            Assert.Equal(1, Grid.Table.Records.Count)
+            K.IsShowClosedItems = True
+            Assert.Equal(2, Grid.Table.Records.Count)
+        End Using
+    End Sub
+
+    ' Job: the beaver territory page lists the territory's current items (status 582/584); the others only when all items are asked for.
+    <Fact>
+    Public Sub ZusatzmoduleBiberrevieritems_ListsCurrentItems()
+        Dim Cs As String = Nothing
+        Dim App = NewSession(Cs)
+        Dim Revier = NewPlace(Cs, "Biberrevier")
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            For Each r In {({"Burg", 582}), ({"Damm", 584}), ({"Alte Burg", 0})}
+                Using cmd As New NpgsqlCommand("INSERT INTO tblGeometrie (GUID_Ort, GUID_Parent, Ortsbezeichnung, Flag_Deleted, Flag_Visible, ID_Status, ID_Verwendung, Flag_Group, Geometrietyp) VALUES (@o, @p, @n, 0, 1, @s, 0, 0, 1)", c)
+                    cmd.Parameters.AddWithValue("o", Guid.NewGuid) : cmd.Parameters.AddWithValue("p", Revier)
+                    cmd.Parameters.AddWithValue("n", r(0)) : cmd.Parameters.AddWithValue("s", r(1))
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+        Using F As New Form, B As New Zusatzmodule_Biberrevieritems With {.Dock = DockStyle.Fill}
+            F.Controls.Add(B)
+            B.Application = App
+            B.IsShowAllItems = False
+            B.GUID_Ort = Revier.ToString
+            F.Show()
+            B.FillGrid(True)
+            Dim Grid = CType(B.Controls.Find("GridGroupingControl", True)(0), NORNERIO.Standard.Controls.GridGroupingEx)
+            Assert.Equal({"Burg", "Damm"}, Grid.Table.Records.Cast(Of Syncfusion.Grouping.Record).Select(Function(x) CStr(x.Item("Ortsbezeichnung"))).OrderBy(Function(x) x).ToArray)
+            B.IsShowAllItems = True
+            B.FillGrid(True)
+            Assert.Equal(3, Grid.Table.Records.Count)
+        End Using
+    End Sub
+
+    ' Job (list's "add literature"): every selected observation gets the literature once; an already linked one is left out.
+    <Fact>
+    Public Sub BeobachtungenEdit_SaveData_LiteraturMappingLinksEachRecordOnce()
+        Dim Cs As String = Nothing
+        Dim App = NewSession(Cs)
+        Dim A = Guid.NewGuid, B = Guid.NewGuid, Lit = Guid.NewGuid
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            For Each g In {A, B}
+                Using cmd As New NpgsqlCommand("INSERT INTO tblDaten (GUID_Daten) VALUES (@g)", c)
+                    cmd.Parameters.AddWithValue("g", g) : cmd.ExecuteNonQuery()
+                End Using
+            Next
+            Using cmd As New NpgsqlCommand("INSERT INTO tblLiteraturMapping (ID_Mapping, GUID_Literatur, GUID_Daten) VALUES (1, @l, @g)", c)
+                cmd.Parameters.AddWithValue("l", Lit) : cmd.Parameters.AddWithValue("g", A) : cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        Dim oBeo As New clsBeobachtungenEdit(App) With {.GUID_Daten = New List(Of String) From {A.ToString, B.ToString}}
+        Assert.True(oBeo.SaveData(clsEnums.eEditDataField.LiteraturMapping, Lit.ToString), String.Join("; ", oBeo.Errors))
+        Assert.Equal(1, oBeo.Count_Updated)
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand("SELECT COUNT(*) FROM tblLiteraturMapping WHERE GUID_Literatur=@l", c)
+                cmd.Parameters.AddWithValue("l", Lit)
+                Assert.Equal(2L, CLng(cmd.ExecuteScalar()))
+            End Using
+        End Using
+    End Sub
+
+    ' Job (list's "link file"): a stored file gets the selected observation as parent; deleting the file drops row and link.
+    <Fact>
+    Public Sub File_StoreLinkAndDelete()
+        Dim Cs As String = Nothing
+        Dim App = NewSession(Cs)
+        Dim Obs = Guid.NewGuid
+        Dim oNew As New clsFile(App) With {.FileURL = "http://localhost/plan.pdf", .Titel = "Plan"}
+        Assert.True(oNew.Store())
+        Dim oFile As New clsFile(App, oNew.GUID_File)
+        Assert.Equal("http://localhost/plan.pdf", oFile.Server_FileURL)
+        Assert.Equal("Plan", oFile.Titel)
+        oFile.FileMapping.ParentsAdd(Obs.ToString)
+        oFile.FileMapping.Store()
+        Assert.Equal({NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(Obs.ToString)}, New clsFile(App, oNew.GUID_File).FileMapping.GUID_Parents.ToArray)
+        Assert.True(oFile.Delete())
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand("SELECT (SELECT COUNT(*) FROM tblFiles) + (SELECT COUNT(*) FROM tblFilesMapping)", c)
+                Assert.Equal(0L, CLng(cmd.ExecuteScalar()))
+            End Using
+        End Using
+    End Sub
+
 End Class

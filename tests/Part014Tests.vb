@@ -289,4 +289,47 @@ Public Class Part014UserTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub InputDialogDropsCharactersNotAllowed()
+        Using f As New Forms.DevEx.frmInputExt("Eingabe", "Anzahl", "")
+            f.AllowedChars = "0123456789"
+            f.Value = "12a3"
+            Assert.Equal("123", f.Value)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub HtmlEditorTakesHtmlEditedInItsSourceView()
+        Using f As New Forms.DevEx.frmEditHTMLRichEdit()
+            f.Show()
+            f.HTMLText = "<p>Hallo</p>"
+            Assert.Equal("<p>Hallo</p>", f.HTMLText)
+            CType(f.Controls.Find("cmdHTMLText", True)(0), DevExpress.XtraEditors.CheckButton).PerformClick()
+            f.Controls.Find("txtSourceCode", True)(0).Text = "<p>Hallo <b>Welt</b></p>"
+            CType(f.Controls.Find("cmdHTMLEdit", True)(0), DevExpress.XtraEditors.CheckButton).PerformClick()
+            Assert.Equal("<p>Hallo <b>Welt</b></p>", f.HTMLText)
+            Assert.Equal("Hallo Welt", CType(f.Controls.Find("RichEdit", True)(0), Control).Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AccordionShowsItsPanelAndRunsItsButton()
+        Using owner As New Panel
+            Dim content As Control = New Panel
+            Dim acc As New NORNERIO.Standard.DevEx.clsAccordion
+            Dim o As Object = owner
+            Dim bar = acc.AddAccordion(o, content, "Details")
+            Assert.Same(bar, owner.Controls(0))
+            Assert.True(bar.Contains(content))
+            Dim clicked As Boolean
+            Dim handler As DevExpress.Utils.ContextItemClickEventHandler = Sub(sender, e) clicked = True
+            Dim btn = acc.AddSmallButton("Neu", Guid.NewGuid, 0, ClickHandler:=handler)
+            btn.PerformClick()
+            Assert.True(clicked)
+            acc.FooterVisible = True
+            acc.FooterText = "3 Einträge"
+            Assert.Equal("3 Einträge", acc.FooterText)
+        End Using
+    End Sub
+
 End Class

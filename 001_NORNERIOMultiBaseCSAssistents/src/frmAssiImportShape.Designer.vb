@@ -430,7 +430,7 @@ Partial Class frmAssiImportShape
         Me.cboEPSG.AllowedSystems = ""
         Me.cboEPSG.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right),System.Windows.Forms.AnchorStyles)
-        Me.cboEPSG.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Pulkovo_1942_83_3_degree_Gauss_Kruger_zone_3
+        Me.cboEPSG.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Gauß_Krueger_Pulkovo_194283_Zone_3
         Me.cboEPSG.IsLabelBold = false
         Me.cboEPSG.IsLabelVisible = false
         Me.cboEPSG.IsReadOnly = false

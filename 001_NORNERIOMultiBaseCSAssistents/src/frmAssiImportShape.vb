@@ -41,7 +41,7 @@ Public Class frmAssiImportShape
 
         _App = Application
 
-        cboOrtstyp.SetDataSource(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Ortstyp), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Ortstyp), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Ortstyp))
+        cboOrtstyp.SetDataSource(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Ortstypen), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Ortstypen), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Ortstypen))
         txtShapeFile.Value = ""
         txtShapeFile.IsReadOnly = True
 
@@ -52,14 +52,14 @@ Public Class frmAssiImportShape
         txtArt.AddItem(263, "Seeadler", "")
 
         txtModultyp.Clear()
-        txtModultyp.AddItem(CInt(clsEnums.eAddInType.Grossvoegel_Brutplaetze), "Großvögel - Brutplatz", "")
-        txtModultyp.AddItem(CInt(clsEnums.eAddInType.Grossvoegel_Rastplaetze), "Großvögel - Rastplatz", "")
+        txtModultyp.AddItem(CInt(clsEnums.eAddInType.Grossvoegel_Brutplatz), "Großvögel - Brutplatz", "")
+        txtModultyp.AddItem(CInt(clsEnums.eAddInType.Grossvoegel_Rastplatz), "Großvögel - Rastplatz", "")
 
         txtJahrBis.Value = _App.NetObjects.Registry.Get34uFormSetting(cApplicationName, cRegistryName, "JahrBis", "")
         txtJahrVon.Value = _App.NetObjects.Registry.Get34uFormSetting(cApplicationName, cRegistryName, "JahrVon", "")
         ' The default 304 matches the first species entry added above.
         txtArt.Value = CInt(_App.NetObjects.Registry.Get34uFormSetting(cApplicationName, cRegistryName, "ID_Art", CStr(304)))
-        txtModultyp.Value = CInt(_App.NetObjects.Registry.Get34uFormSetting(cApplicationName, cRegistryName, "Modultyp", CStr(clsEnums.eAddInType.Grossvoegel_Brutplaetze)))
+        txtModultyp.Value = CInt(_App.NetObjects.Registry.Get34uFormSetting(cApplicationName, cRegistryName, "Modultyp", CStr(clsEnums.eAddInType.Grossvoegel_Brutplatz)))
         chkImportShapeData.Checked = CBool(_App.NetObjects.Registry.Get34uFormSetting(cApplicationName, cRegistryName, "ImportShapeData", CStr(False)))
         ' "0" is the stored default. ID_Ortstyp also returns 0 whenever the value is not numeric.
         cboOrtstyp.Value = _App.NetObjects.Registry.Get34uFormSetting(cApplicationName, cRegistryName, "Ortstyp", "0")
@@ -345,7 +345,7 @@ Public Class frmAssiImportShape
                         Return False
                     End If
 
-                    oShapeFile = OpenShapeFile(FileName)
+                    oShapeFile = Standard.GIS.clsFunctions.OpenShapeFile(FileName)
 
                     If oShapeFile Is Nothing Then
                         MessageBox.Show("Die angegebene Shape-Datei kann nicht geöffnet werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)

@@ -74,7 +74,9 @@ Partial Public Class frmAssiInitDataBase
 
     ' The service is found by its display name, compared case-insensitively. ServiceName is kept
     ' because that is what StartService receives. The loop stops at the first match.
-    For Each Service As ServiceProcess.ServiceController In ServiceProcess.ServiceController.GetServices()
+    Dim Services As ServiceProcess.ServiceController() = {}
+    Try : Services = ServiceProcess.ServiceController.GetServices() : Catch ex As NotImplementedException : End Try ' Mono on Linux lists no Windows services.
+    For Each Service As ServiceProcess.ServiceController In Services
       If Service.DisplayName.Trim.ToUpper = "SQL Server (MultiBaseCS)".Trim.ToUpper Then
 
         ServerDisplayName = Service.ServiceName

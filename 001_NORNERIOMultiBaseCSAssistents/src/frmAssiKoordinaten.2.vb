@@ -235,7 +235,7 @@ Partial Public Class frmAssiKoordinaten
 
             With c
                 .SetNewFundpunkt(xWGS84, yWGS84, 4326)
-                Dim o As DotSpatial.Topology.Coordinate
+                Dim o As NetTopologySuite.Geometries.Coordinate
                 o = .GetCoordinate(Me.cboEPSG2.EPSG)
 
                 Me.txtTK25MTB.Value = CStr(c.TK25Raster)

@@ -44,7 +44,7 @@ Partial Public Class frmAssiKoordinaten
                     _CoordSystem.EPSG = Me.cboEPSG1.EPSG
                     ' Pairs outside the extended extent of the chosen system are rejected before
                     ' any conversion is tried.
-                    If _CoordSystem.IsInBoundsExtended(New DotSpatial.Topology.Coordinate(CDbl(Me.txtRechtswert.Value.Replace(".", ",")), CDbl(Me.txtHochwert.Value.Replace(".", ","))), _CoordSystem.PROJ4String) = False Then
+                    If _CoordSystem.IsInBoundsExtended(New NetTopologySuite.Geometries.Coordinate(CDbl(Me.txtRechtswert.Value.Replace(".", ",")), CDbl(Me.txtHochwert.Value.Replace(".", ","))), _CoordSystem.PROJ4String) = False Then
                         MsgBox("Aus dem angegebenen Koordinatenpaar konnte kein gültiger Fundpunkt ermittelt werden. Bitte prüfen Sie die eingegebenen Koordinaten sowie das angegebene Referenzsystem.", MsgBoxStyle.Exclamation, cApplicationName)
                         Exit Sub
 
@@ -152,7 +152,7 @@ Partial Public Class frmAssiKoordinaten
 
                     ' If GetRaster finds no sheet, Blatt is Nothing and this call throws, which
                     ' ends in the Cancel path of the Catch.
-                    Dim _Minutenfeld As DotSpatial.Topology.Polygon = Blatt.ChildPolygonMinutenfeld(_Quadrant, _Minutenraster, Me.cboTK25MinutenRasterModus.Value)
+                    Dim _Minutenfeld As NetTopologySuite.Geometries.Polygon = Blatt.ChildPolygonMinutenfeld(_Quadrant, _Minutenraster, Me.cboTK25MinutenRasterModus.Value)
                     ' The minute-field centroid is passed as EPSG 4258. The raster value kept
                     ' afterwards is read back from the resulting point rather than taken from the
                     ' input.
@@ -237,7 +237,7 @@ Partial Public Class frmAssiKoordinaten
                     Exit Sub
                 End If
 
-                Dim Coord As DotSpatial.Topology.Coordinate
+                Dim Coord As NetTopologySuite.Geometries.Coordinate
                 Dim Quadrant As Integer = 0
 
                 If Me.optLAEARasterQuadrant.Checked = True Then
@@ -311,7 +311,7 @@ Partial Public Class frmAssiKoordinaten
                 _Result = Result_frmAssiKoordinaten.Raster
 
                 Dim RasterItem As clsRasterItem
-                Dim Coord As DotSpatial.Topology.Coordinate
+                Dim Coord As NetTopologySuite.Geometries.Coordinate
                 Dim Quadrant As Integer = 0
 
                 Dim _UserValue As Integer
@@ -468,7 +468,7 @@ Partial Public Class frmAssiKoordinaten
             Me.txtTK25MTB.IsCheckForListItems = True
             Me.txtTK25MTB.Value = MTB
         Catch ex As Exception
-            Me.txtTK25MTB.Type = Standard.Controls.EingabeStyle.eType.Character
+            Me.txtTK25MTB.Type = Standard.Controls.EingabeStyle.eType.Textbox
             Me.txtTK25MTB.IsCheckForListItems = False
         Finally
             Me.Cursor = Cursors.Default
@@ -495,7 +495,7 @@ Partial Public Class frmAssiKoordinaten
             Me.txtLAEAValue.Type = Standard.Controls.EingabeStyle.eType.Numeric
             Me.txtLAEAValue.IsCheckForListItems = True
         Catch ex As Exception
-            Me.txtLAEAValue.Type = Standard.Controls.EingabeStyle.eType.Character
+            Me.txtLAEAValue.Type = Standard.Controls.EingabeStyle.eType.Textbox
             Me.txtLAEAValue.IsCheckForListItems = False
         Finally
             Me.Cursor = Cursors.Default

@@ -23,7 +23,7 @@ Partial Public Class frmAssiKoordinaten
 
     'Eingabesicherheit 
     Private Sub cmdInsertCoordsFromClipboard_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdInsertCoordsFromClipboard.Click
-        Dim clsFunc As New clsFunctions, _
+        Dim clsFunc As New Standard.GIS.clsFunctions, _
             strCoord As String, _
             l As Double, _
             b As Double
@@ -33,11 +33,11 @@ Partial Public Class frmAssiKoordinaten
             strCoord = My.Computer.Clipboard.GetText()
 
             ' Fields change only when the text parses; otherwise they keep their content.
-            If clsFunctions.String2Dezimalgrad(strCoord, l, b) Then
+            If Standard.GIS.clsFunctions.String2Dezimalgrad(strCoord, l, b) Then
 
                 ' Pasted values are taken as WGS84 decimal degrees, so system and input mode are
                 ' switched before the text is written.
-                cboEPSG2.EPSG = clsCoordinateSystem.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84
+                cboEPSG2.EPSG = clsCoordinateSystems.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84
                 cboEingabeTyp.Value = CStr(eEingabeModus.Dezimal)
 
                 ' Sign sits in a fixed column and numbers are space-padded so every value fills

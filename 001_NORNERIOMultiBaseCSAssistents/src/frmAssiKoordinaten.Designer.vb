@@ -785,7 +785,7 @@ Partial Class frmAssiKoordinaten
         Me.cboEPSG2.AllowedSystems = "4326,4314,4258,4178"
         Me.cboEPSG2.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.cboEPSG2.EPSG = CType(4326, NORNERIO.Standard.GIS.clsCoordinateSystem.eKnownEPSGSystems)
+        Me.cboEPSG2.EPSG = CType(4326, NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems)
         Me.cboEPSG2.IsLabelBold = False
         Me.cboEPSG2.IsLabelVisible = True
         Me.cboEPSG2.Label = "Referenzsystem"
@@ -821,7 +821,7 @@ Partial Class frmAssiKoordinaten
         Me.cboEPSG1.AllowedSystems = ""
         Me.cboEPSG1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.cboEPSG1.EPSG = CType(31468, NORNERIO.Standard.GIS.clsCoordinateSystem.eKnownEPSGSystems)
+        Me.cboEPSG1.EPSG = CType(31468, NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems)
         Me.cboEPSG1.IsLabelBold = False
         Me.cboEPSG1.IsLabelVisible = True
         Me.cboEPSG1.Label = "Referenzsystem"

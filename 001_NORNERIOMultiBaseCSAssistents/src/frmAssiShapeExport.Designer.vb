@@ -788,7 +788,7 @@ Partial Class frmAssiShapeExport
         Me.cboEPSG.AllowedSystems = ""
         Me.cboEPSG.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.cboEPSG.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystem.eKnownEPSGSystems.EPSG_31467
+        Me.cboEPSG.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.EPSG_31467
         Me.cboEPSG.IsLabelBold = False
         Me.cboEPSG.IsLabelVisible = False
         Me.cboEPSG.Label = "Referenzsystem"

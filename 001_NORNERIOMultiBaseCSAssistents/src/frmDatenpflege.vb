@@ -237,7 +237,7 @@ Public Class frmDatenpflege
     Private Sub cmdSpecialFunctions_Click(sender As Object, e As EventArgs) Handles cmdSpecialFunctions.Click
         ' Only the Admin group can switch to service functions. The user group filter in InitList
         ' still applies after the switch.
-        If _App.User.UserGroup <> eUserGroup.Admin Then
+        If _App.User.UserGroup <> eUserGroup.Admin_3 Then
             MessageBox.Show("Diese Funktion ist nur unter dem Admin-Login verfügbar.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If

@@ -80,12 +80,12 @@ Partial Public Class clsApplication
   Private _DisableTimer As Boolean
   Private _IsConnectedToInternet As clsEnums.eInternetConnectState
   Private _ExcludeGMapMaps As List(Of String)
-  Private _ErrorLogs As List(Of udtErrorLog)
+  Private _ErrorLogs As New List(Of udtErrorLog)
   Private _DataTable_GeographicItems As DataTable
   Private _Key_GeographicItems As String
   Private _SumIDVersion As Long
 
-  Private _LoginGUIDUser As String
+  Private _LoginGUIDUser As String = ""
   Private _AuthServer_Refreshing As Boolean
   Private _BackWorker_AnzahlDaten As Integer
   ''' <summary>

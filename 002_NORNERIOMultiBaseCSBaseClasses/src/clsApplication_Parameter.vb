@@ -15,6 +15,7 @@ Public Class clsApplication_Parameter
         UserRegistryValue = 3
         IniFileAdminValue = 4
         ParameterValue = 5
+        RegistryAdminValue = 6
     End Enum
     Public Enum eApplicationParameterValueType
         Text = 1

@@ -13,6 +13,13 @@ Public Class clsApplication_System
     ''' it.
     ''' </summary>
     Private ReadOnly _App As clsApplication = Nothing
+    ''' <summary>Mono on Linux has no public documents folder; the user's profile stands in for it.</summary>
+    Private Shared ReadOnly Property CommonDocumentsFolder As String
+        Get
+            Dim Docs As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonDocuments)
+            Return If(Docs <> "", Docs, Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "Documents"))
+        End Get
+    End Property
 #End Region
 #Region " Enums "
     ''' <summary>
@@ -154,7 +161,7 @@ Public Class clsApplication_System
             ' C:\Users\Public. This getter then yields
             ' C:\Users\Public\<vendor>\<product>\UploadFiles. Every read creates any missing level
             ' as a side effect.
-            Dim Folder As String = New DirectoryInfo(Environment.GetFolderPath(Environment.SpecialFolder.CommonDocuments)).Parent.FullName
+            Dim Folder As String = New DirectoryInfo(CommonDocumentsFolder).Parent.FullName
             If Not (Folder.EndsWith("\")) Then Folder = Folder & "\"
             Folder = Folder & "melrevik GmbH"
             If Not (System.IO.Directory.Exists(Folder)) Then System.IO.Directory.CreateDirectory(Folder)
@@ -171,7 +178,7 @@ Public Class clsApplication_System
     End Property
     Public ReadOnly Property TemplateDataFolder As String
         Get
-            Dim Folder As String = New DirectoryInfo(Environment.GetFolderPath(Environment.SpecialFolder.CommonDocuments)).Parent.FullName
+            Dim Folder As String = New DirectoryInfo(CommonDocumentsFolder).Parent.FullName
             If Not (Folder.EndsWith("\")) Then Folder = Folder & "\"
             Folder = Folder & "melrevik GmbH"
             If Not (System.IO.Directory.Exists(Folder)) Then System.IO.Directory.CreateDirectory(Folder)
@@ -186,7 +193,7 @@ Public Class clsApplication_System
     End Property
     Public ReadOnly Property CheckTemplateDataFolder As String
         Get
-            Dim Folder As String = New DirectoryInfo(Environment.GetFolderPath(Environment.SpecialFolder.CommonDocuments)).Parent.FullName
+            Dim Folder As String = New DirectoryInfo(CommonDocumentsFolder).Parent.FullName
             If Not (Folder.EndsWith("\")) Then Folder = Folder & "\"
             Folder = Folder & "melrevik GmbH"
             If Not (System.IO.Directory.Exists(Folder)) Then System.IO.Directory.CreateDirectory(Folder)
@@ -201,7 +208,7 @@ Public Class clsApplication_System
     End Property
     Public ReadOnly Property WMSDataFolder As String
         Get
-            Dim Folder As String = New DirectoryInfo(Environment.GetFolderPath(Environment.SpecialFolder.CommonDocuments)).Parent.FullName
+            Dim Folder As String = New DirectoryInfo(CommonDocumentsFolder).Parent.FullName
             If Not (Folder.EndsWith("\")) Then Folder = Folder & "\"
             Folder = Folder & "melrevik GmbH"
             If Not (System.IO.Directory.Exists(Folder)) Then System.IO.Directory.CreateDirectory(Folder)
@@ -216,7 +223,7 @@ Public Class clsApplication_System
     End Property
     Public ReadOnly Property WMTSDataFolder As String
         Get
-            Dim Folder As String = New DirectoryInfo(Environment.GetFolderPath(Environment.SpecialFolder.CommonDocuments)).Parent.FullName
+            Dim Folder As String = New DirectoryInfo(CommonDocumentsFolder).Parent.FullName
             If Not (Folder.EndsWith("\")) Then Folder = Folder & "\"
             Folder = Folder & "melrevik GmbH"
             If Not (System.IO.Directory.Exists(Folder)) Then System.IO.Directory.CreateDirectory(Folder)
@@ -231,7 +238,7 @@ Public Class clsApplication_System
     End Property
     Public ReadOnly Property UpdatesFolder As String
         Get
-            Dim Folder As String = New DirectoryInfo(Environment.GetFolderPath(Environment.SpecialFolder.CommonDocuments)).Parent.FullName
+            Dim Folder As String = New DirectoryInfo(CommonDocumentsFolder).Parent.FullName
             If Not (Folder.EndsWith("\")) Then Folder = Folder & "\"
             Folder = Folder & "melrevik GmbH"
             If Not (System.IO.Directory.Exists(Folder)) Then System.IO.Directory.CreateDirectory(Folder)
@@ -246,7 +253,7 @@ Public Class clsApplication_System
     End Property
     Public ReadOnly Property WebView2Folder As String
         Get
-            Dim Folder As String = New DirectoryInfo(Environment.GetFolderPath(Environment.SpecialFolder.CommonDocuments)).Parent.FullName
+            Dim Folder As String = New DirectoryInfo(CommonDocumentsFolder).Parent.FullName
             If Not (Folder.EndsWith("\")) Then Folder = Folder & "\"
             Folder = Folder & "melrevik GmbH"
             If Not (System.IO.Directory.Exists(Folder)) Then System.IO.Directory.CreateDirectory(Folder)
@@ -261,7 +268,7 @@ Public Class clsApplication_System
     End Property
     Public ReadOnly Property PublicUsersMBCSFolder As String
         Get
-            Dim Folder As String = New DirectoryInfo(Environment.GetFolderPath(Environment.SpecialFolder.CommonDocuments)).Parent.FullName
+            Dim Folder As String = New DirectoryInfo(CommonDocumentsFolder).Parent.FullName
             If Not (Folder.EndsWith("\")) Then Folder = Folder & "\"
             Folder = Folder & "melrevik GmbH"
             If Not (System.IO.Directory.Exists(Folder)) Then System.IO.Directory.CreateDirectory(Folder)
@@ -275,7 +282,7 @@ Public Class clsApplication_System
     End Property
     Public ReadOnly Property MapTilesDataFolder As String
         Get
-            Dim Folder As String = New DirectoryInfo(Environment.GetFolderPath(Environment.SpecialFolder.CommonDocuments)).Parent.FullName
+            Dim Folder As String = New DirectoryInfo(CommonDocumentsFolder).Parent.FullName
             If Not (Folder.EndsWith("\")) Then Folder = Folder & "\"
             Folder = Folder & "melrevik GmbH"
             If Not (System.IO.Directory.Exists(Folder)) Then System.IO.Directory.CreateDirectory(Folder)
@@ -290,7 +297,7 @@ Public Class clsApplication_System
     End Property
     Public ReadOnly Property LocalRefXFileName As String
         Get
-            Dim Folder As String = New DirectoryInfo(Environment.GetFolderPath(Environment.SpecialFolder.CommonDocuments)).Parent.FullName
+            Dim Folder As String = New DirectoryInfo(CommonDocumentsFolder).Parent.FullName
             If Not (Folder.EndsWith("\")) Then Folder = Folder & "\"
             Folder = Folder & "melrevik GmbH"
             If Not (System.IO.Directory.Exists(Folder)) Then System.IO.Directory.CreateDirectory(Folder)
@@ -333,7 +340,7 @@ Public Class clsApplication_System
             ' been removed. The fallback path is returned but not written back, so the registry
             ' keeps the old value until the setter runs.
             If Not (Directory.Exists(value)) Then
-                value = New DirectoryInfo(Environment.GetFolderPath(Environment.SpecialFolder.CommonDocuments)).Parent.FullName
+                value = New DirectoryInfo(CommonDocumentsFolder).Parent.FullName
                 If Not (value.EndsWith("\")) Then value = value & "\"
                 value = value & "melrevik GmbH"
                 If Not (Directory.Exists(value)) Then System.IO.Directory.CreateDirectory(value)
@@ -361,7 +368,7 @@ Public Class clsApplication_System
             If _Reg Is Nothing Then _Reg = New clsRegistry
             Dim value As String = _Reg.Get34uAppSetting("MultiBaseCS", "BirdBaseSettings", "BasisFolder_Briefe", "").ToString
             If Not (Directory.Exists(value)) Then
-                value = New DirectoryInfo(Environment.GetFolderPath(Environment.SpecialFolder.CommonDocuments)).Parent.FullName
+                value = New DirectoryInfo(CommonDocumentsFolder).Parent.FullName
                 If Not (value.EndsWith("\")) Then value = value & "\"
                 value = value & "melrevik GmbH"
                 If Not (Directory.Exists(value)) Then System.IO.Directory.CreateDirectory(value)

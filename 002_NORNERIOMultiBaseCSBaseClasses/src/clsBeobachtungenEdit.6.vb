@@ -8,6 +8,7 @@ Partial Public Class clsBeobachtungenEdit
     Public Enum eSpecialFunctions
         CalculateHoehe = 1
         CalculateOrtsbezeichnung = 2
+        None = 0
     End Enum
 
 #End Region

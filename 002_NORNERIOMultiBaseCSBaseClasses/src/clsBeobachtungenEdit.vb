@@ -418,6 +418,7 @@ Partial Public Class clsBeobachtungenEdit
                 Return "Ersteller"
             Case clsEnums.eEditDataField.ArtValid
                 Return "Art (gültige Art verwenden)"
+            Case clsEnums.eEditDataField.txtGefährdungskategorie : Return "Gefährdungskategorie"
             ' 0 means no field has been chosen yet, so it gets a prompt text instead of a
             ' field name.
             Case 0

@@ -102,6 +102,8 @@ Partial Public Class clsBeobachtungenList
         KorrekturElemente = 91
         ID_SpezielleGruppe_WithChilds = 92
         Datum_Insert = 93
+        SQL_File = 94
+        SpatialQuery = 95
     End Enum
 
     ''' <summary>

@@ -948,7 +948,7 @@ Public Class clsCloudFunctions
                         Case Else
                           ' IsUnicodeField decides per table and column how FormatValue writes the
                           ' text literal.
-                          strValue = Standard.Components.clsGlobalFunctions.FormatValue(oRowDataset(C.ColumnName).ToString, True, False, "", _App.Database.DBMS, clsFunctions.IsUnicodeField(CloudTable.TableName, C.ColumnName))
+                          strValue = Standard.Components.clsGlobalFunctions.FormatValue(oRowDataset(C.ColumnName).ToString, True, False, "", _App.Database.DBMS, NORNERIO.MultiBaseCS.Tables.clsFunctions.IsUnicodeField(CloudTable.TableName, C.ColumnName))
                           If _App.Database.DBMS = 3 Then
                             ' Only for DBMS 3, a memo field whose formatted value exceeds 4000
                             ' characters is left out of the statement and handed to
@@ -1496,7 +1496,7 @@ Public Class clsCloudFunctions
                           strValue = Standard.Components.clsGlobalFunctions.FormatBoolean(Standard.Components.clsGlobalFunctions.NZ(oRowDataset(C.ColumnName), 0), _App.Database.OLEDBConnection)
 
                         Case Else
-                          strValue = Standard.Components.clsGlobalFunctions.FormatValue(oRowDataset(C.ColumnName).ToString, True, False, "", _App.Database.DBMS, clsFunctions.IsUnicodeField(CloudTable.TableName, C.ColumnName))
+                          strValue = Standard.Components.clsGlobalFunctions.FormatValue(oRowDataset(C.ColumnName).ToString, True, False, "", _App.Database.DBMS, NORNERIO.MultiBaseCS.Tables.clsFunctions.IsUnicodeField(CloudTable.TableName, C.ColumnName))
 
                           'Befindet sich das Memofeld in der Liste von memofeldern, die im Update selbst nicht berücksichtigt werden können, wird nur geprüft, ob der bearbeitete String länger als 4000 Zeichen ist.
 
@@ -1995,7 +1995,7 @@ Public Class clsCloudFunctions
                           strValue = Standard.Components.clsGlobalFunctions.FormatBoolean(Standard.Components.clsGlobalFunctions.NZ(oRow(C.ColumnName), 0), _App.Database.OLEDBConnection)
 
                         Case Else
-                          strValue = Standard.Components.clsGlobalFunctions.FormatValue(oRow(C.ColumnName).ToString, True, False, "", _App.Database.DBMS, clsFunctions.IsUnicodeField(CloudDependentTable.TableName, C.ColumnName))
+                          strValue = Standard.Components.clsGlobalFunctions.FormatValue(oRow(C.ColumnName).ToString, True, False, "", _App.Database.DBMS, NORNERIO.MultiBaseCS.Tables.clsFunctions.IsUnicodeField(CloudDependentTable.TableName, C.ColumnName))
 
                           'Befindet sich das Memofeld in der Liste von memofeldern, die im Update selbst nicht berücksichtigt werden können, wird nur geprüft, ob der bearbeitete String länger als 4000 Zeichen ist.
 
@@ -2083,7 +2083,7 @@ Public Class clsCloudFunctions
                           strValue = Standard.Components.clsGlobalFunctions.FormatBoolean(Standard.Components.clsGlobalFunctions.NZ(oRow(C.ColumnName), 0), _App.Database.OLEDBConnection)
 
                         Case Else
-                          strValue = Standard.Components.clsGlobalFunctions.FormatValue(oRow(C.ColumnName).ToString, True, False, "", _App.Database.DBMS, clsFunctions.IsUnicodeField(CloudDependentTable.TableName, C.ColumnName))
+                          strValue = Standard.Components.clsGlobalFunctions.FormatValue(oRow(C.ColumnName).ToString, True, False, "", _App.Database.DBMS, NORNERIO.MultiBaseCS.Tables.clsFunctions.IsUnicodeField(CloudDependentTable.TableName, C.ColumnName))
 
                           'Befindet sich das Memofeld in der Liste von memofeldern, die im Update selbst nicht berücksichtigt werden können, wird nur geprüft, ob der bearbeitete String länger als 4000 Zeichen ist.
 

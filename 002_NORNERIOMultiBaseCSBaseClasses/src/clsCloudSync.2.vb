@@ -113,7 +113,7 @@ Partial Public Class clsCloudSync
 
             ' Tables upload in enum order, with END excluded, so parent tables listed earlier
             ' reach the server before later ones.
-            For eTable = clsCloudTables.eCloudTables.START To clsCloudTables.eCloudTables.[END] - 1
+            For eTable = clsCloudTables.eCloudTables.START To clsCloudTables.eCloudTables.NOTABLES - 1
 
                 oCloudTable = _CloudTables.Item(eTable)
                 blnActivity = False
@@ -220,7 +220,7 @@ Partial Public Class clsCloudSync
                                             ' attempt, so each retry reads the current dependent
                                             ' rows.
                                             strSQL_CloudServer_dependent = oCloudTable.CloudDependentTables(eTable_Dep).DatasetSQL(oData, _App.Database.DBMS)
-                                            strBATType_DependendTable = oCloudTable.CloudDependentTables(eTable_Dep).ID_Batleben(oData, _App.Database.DBMS)
+                                            strBATType_DependendTable = oCloudTable.CloudDependentTables(eTable_Dep).DeleteSQL(oData, _App.Database.DBMS)
 
                                             If strSQL_CloudServer_dependent.Trim = "" Then Exit Do
 

@@ -498,6 +498,22 @@ Public Class clsCloudTables
         tblUser = 19
         tblImporte = 20
         NOTABLES = 21
+        tblMonitoringGebietsgruppenFlaechen = 101
+        DbInfo = 102
+        tblMasterText = 103
+        tblParameter = 104
+        tblOrte = 105
+        ORTE_GEMARKUNG = 106
+        tblAnspr = 107
+        tblSchaeden10_V1 = 108
+        tblVorhaben = 109
+        Projekt_Dokument = 110
+        Projekt_Plan = 111
+        Projekt_TR = 112
+        Projekt_Vermessung = 113
+        tblPruefungTrinkW = 114
+        tblAdressen = 115
+        tblMasterCheckListItem = 116
     End Enum
 
     Enum eCloudDependentTables
@@ -524,6 +540,8 @@ Public Class clsCloudTables
         tblGeometrieJournal = 20
         tblFFHLRTBewertungArten = 21
         NOTABLES = 22
+        tblDatenBeobachter = 101
+        tblDatenFiles = 102
     End Enum
 
     ''' <summary>

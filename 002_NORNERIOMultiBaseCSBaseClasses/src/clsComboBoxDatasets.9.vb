@@ -299,6 +299,9 @@ Partial Public Class clsComboBoxDatasets
 
 
         auto = 0
+        Beob_Datenträger
+        Beob_Ordner
+        Unbekannt = 0
     End Enum
 
 #End Region

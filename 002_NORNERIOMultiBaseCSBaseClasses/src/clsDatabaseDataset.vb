@@ -238,7 +238,7 @@ Public Class clsDataBaseDataset
 
         ' Max compares the raw cell values. On a table without rows it yields Nothing, which gives
         ' 0 below.
-        oValue = Aggregate row As DataRow In _DataTables.Item(TableName.Trim.ToLower) Into Max(row(sFieldName))
+        oValue = _DataTables.Item(TableName.Trim.ToLower).AsEnumerable.Max(Function(row) row(sFieldName))
 
         If (oValue Is Nothing) Then Return 0
         If (NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(oValue) = False) Then Return 0
@@ -259,7 +259,7 @@ Public Class clsDataBaseDataset
         If (_DataTables.ContainsKey(TableName.Trim.ToLower) = False) Then Return 0
         If (_DataTables.Item(TableName.Trim.ToLower).Columns.Contains(sFieldName) = False) Then Return 0
 
-        oValue = Aggregate row As DataRow In _DataTables.Item(TableName.Trim.ToLower) Into Min(row(sFieldName))
+        oValue = _DataTables.Item(TableName.Trim.ToLower).AsEnumerable.Min(Function(row) row(sFieldName))
 
         If (oValue Is Nothing) Then Return 0
         If (NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(oValue) = False) Then Return 0

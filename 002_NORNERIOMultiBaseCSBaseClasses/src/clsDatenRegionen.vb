@@ -251,7 +251,7 @@ Public Class clsDatenRegionen
 
             Select Case Me.Modus
                 Case eModus.ShapeFile
-                    If Not IO.File.Exists(Me.ShapeFile) Then
+                    If Not System.IO.File.Exists(Me.ShapeFile) Then
                         RaiseEvent LogError("Die angegebene Shape-Datei ist nicht vorhanden.")
                         Exit Function
                     End If

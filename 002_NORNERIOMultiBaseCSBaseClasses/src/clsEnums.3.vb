@@ -155,6 +155,7 @@ Partial Public Class clsEnums
         BirdBaseBeringerStatistik = 22
         SPABrutbestandszahlen = 23
         RangeListeJahr = 24
+        Wolf = 25
     End Enum
 
     Public Enum eAnalysisTypeBatBase
@@ -207,6 +208,8 @@ Partial Public Class clsEnums
         NoSpecificEdition = 0
         BirdBase = 1
         PreventionEdition = 2
+        Exchange
+        Testversion
     End Enum
 
     ''' <summary>
@@ -219,6 +222,7 @@ Partial Public Class clsEnums
         Server = 400
         WetNet = 500
         BirdData = 600
+        TransApp = 100
     End Enum
 
     ''' <summary>
@@ -537,6 +541,8 @@ Partial Public Class clsEnums
         Erstellen = 5
         KeinePruefung = 6
         Point = 7
+        Ort_Update = 8
+        Ort_CreateIfNotExistDontUpdate = 9
     End Enum
 
     ''' <summary>

@@ -62,6 +62,29 @@ Partial Public Class clsEnums
 
         Anzahlen = 26
 
+        oeAddToEtiketten
+        oeRemoveFromEtiketten
+        oeSetQuellenAngabeAusLiteratur
+        oeSetQuellenAngabe
+        oeDeleteQuellenAngabe
+        oeSetLiteraturStelle
+        oeDeleteLietraturStelle
+        oeSetTaxon
+        oeSetSKU
+        oeSetEuringCodeChange
+        oeSetGefährdungskategorie
+        oeSetGefährdungskategorieLand
+        oeSetGefährdungskategorieEU
+        oeSetGefährdungskategorieBuND
+        oeSetIUCNRL
+        oeSetGeschlecht
+        oeSetBeansprucht
+        oeSetOGRbesetzt
+        oeSetReviewStatus
+        oeSetKorrektukStop
+        oeSetApproved
+        oeSetStatusChecklist
+        oeSetStatusFeldliste
     End Enum
 
     Enum eEditDataModeOrte
@@ -70,6 +93,11 @@ Partial Public Class clsEnums
         SynchronisationOff = 3
         FilterOn = 4
         FilterOff = 5
+        Export_aktivieren
+        Export_deaktivieren
+        ReloadItems
+        ReloadNewItems
+        Texte
     End Enum
 
     Enum eEditableEntity
@@ -181,6 +209,7 @@ Partial Public Class clsEnums
         Muskel = 101
         Durchgang = 102
         ArtValid = 103
+        txtGefährdungskategorie = 104
     End Enum
 
     Enum eEditDataFieldFile

@@ -369,6 +369,7 @@ Partial Public Class clsEnums
     <Description("Gültiges Taxon")> TaxaGueltig = 0
     <Description("Ungültiges Taxon")> TaxaUngueltig = 1
     <Description("Synonym")> TaxaSynonym = 2
+    <Description("Unterart")> Unterart = 3
   End Enum
 
   Public Enum eTempTableType
@@ -471,6 +472,7 @@ Partial Public Class clsEnums
     tblMasterData_Arten = 2
     tblOrte = 3
     tblMasterData_Beobachter = 4
+        Alle = 0
   End Enum
   Public Enum eVerknuepfungsmodus
     Ortszuordnung = 1

@@ -4,7 +4,7 @@ Imports NORNERIO.Standard.Components
 ''' One row of tblFiles, loaded by its GUID. The file itself lies under the picture path as
 ''' GUID_File plus FileExtension (FileNameIntern); FileName is the name it was added under.
 ''' </summary>
-Public Class clsFile
+Partial Public Class clsFile
     Private _App As clsApplication
 
     Public ReadOnly Property GUID_File As String = ""

@@ -13,181 +13,181 @@ Partial Public Class clsMasterData
                 ' taken from the table (CanEdit, HasFlagVisible, KeyFieldName) is therefore the
                 ' same for each of them.
                 Case clsEnums.eMasterData.Amphibien_Reptilien
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Arten)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblArten)
                 Case clsEnums.eMasterData.Fische
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Arten)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblArten)
                 Case clsEnums.eMasterData.Saeugetiere
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Arten)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblArten)
                 Case clsEnums.eMasterData.Voegel
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Arten)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblArten)
                 Case clsEnums.eMasterData.Wirbellose
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Arten)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblArten)
                 Case clsEnums.eMasterData.Pflanzen
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Arten)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblArten)
                 Case clsEnums.eMasterData.Pilze
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Arten)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblArten)
                 Case clsEnums.eMasterData.AlleArten
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Arten)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblArten)
                 Case clsEnums.eMasterData.Artengruppe
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Artengruppe)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblArtengruppen)
                 Case clsEnums.eMasterData.SpezielleArtengruppe
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.SpezielleArtengruppe)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblSpezielleArtengruppen)
                 Case clsEnums.eMasterData.Atlas
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Atlas)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblAtlas)
                 Case clsEnums.eMasterData.Benutzerdefiniertes_SQL_Statement
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Benutzerdefiniertes_SQL_Statement)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblUserSQL)
                 Case clsEnums.eMasterData.Beobachter
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Beobachter)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblBeobachter)
                 Case clsEnums.eMasterData.Biotoptyp
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Biotoptyp)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblBiotopReferenz)
                 Case clsEnums.eMasterData.Datenbankherkunft
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Datenbankherkunft)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblDatenbankherkunft)
                 Case clsEnums.eMasterData.Einheit
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Einheit)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblEinheiten)
                 Case clsEnums.eMasterData.Herkunft
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Herkunft)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblHerkunft)
                 Case clsEnums.eMasterData.Merkmal
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Merkmal)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblMerkmal)
                 Case clsEnums.eMasterData.Nachweistyp
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Nachweistyp)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblNachweistyp)
                 Case clsEnums.eMasterData.Qualitaet
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Qualitaet)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblQualitaet)
                 Case clsEnums.eMasterData.Reproduktionsstadium
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Reproduktionsstadium)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblReproduktion)
                 Case clsEnums.eMasterData.Sammlung
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Sammlung)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblSammlung)
                 Case clsEnums.eMasterData.Toleranz
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Toleranz)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblToleranz)
                 Case clsEnums.eMasterData.Verhalten
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Verhalten)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblVerhalten)
                 Case clsEnums.eMasterData.Vordefiniertes_Zusatzfeld
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Vordefiniertes_Zusatzfeld)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblUserFields)
                 Case clsEnums.eMasterData.Vordefiniertes_Zusatzfeld_Wert
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Vordefiniertes_Zusatzfeld_Wert)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblUserRefList)
                 Case clsEnums.eMasterData.Literatur
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Literatur)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblLiteratur)
                 Case clsEnums.eMasterData.User
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.User)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblUser)
                 Case clsEnums.eMasterData.ActionLog
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.ActionLog)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblLog)
                 Case clsEnums.eMasterData.ErrorLog
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.ErrorLog)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblErrorLog)
                 Case clsEnums.eMasterData.SpezielleArtengruppe_Arten
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.SpezielleArtengruppe_Artentabelle)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblArten)
                 Case clsEnums.eMasterData.Stadium
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Stadium)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblStadium)
                 Case clsEnums.eMasterData.Substrat
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Substrat)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblSubstrat)
                 Case clsEnums.eMasterData.Substratzustand
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Substratzustand)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblSubstratzustand)
                 Case clsEnums.eMasterData.Wuchsstelle
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Wuchsstelle)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblWuchsstelle)
                 Case clsEnums.eMasterData.Quartiertyp
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Quartiertyp)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblQuartiertyp)
                 Case clsEnums.eMasterData.Ortstyp
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Ortstyp)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblOrtstyp)
                 Case clsEnums.eMasterData.Ortsdetails
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Ortsdetails)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblGeometrieZusatzinfo)
                 Case clsEnums.eMasterData.Ortsdetail_Referenzen
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Ortsdetail_Referenzen)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblGeometrieReferenzen)
                 Case clsEnums.eMasterData.Alter
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Alter)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblAlter)
                 ' Many lists (Verletzung_*, BatBase_*, most BirdBase_*, Genauigkeit*, FundTyp and
                 ' others) are stored in Vordefiniertes_Zusatzfeld_Wert. CanEditData,
                 ' HasVisibleFlag and KeyFieldName override the table's answers for each of them:
                 ' read-only, no visible flag, key ID_URef. A new list stored here needs the same
                 ' entry in all three.
                 Case clsEnums.eMasterData.Verletzung_Aktueller_Zustand
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Vordefiniertes_Zusatzfeld_Wert)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblUserRefList)
                 Case clsEnums.eMasterData.Verletzung_Art
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Vordefiniertes_Zusatzfeld_Wert)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblUserRefList)
                 Case clsEnums.eMasterData.Verletzung_Koerperseite
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Vordefiniertes_Zusatzfeld_Wert)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblUserRefList)
 
                 Case clsEnums.eMasterData.BatBase_Ringfarben
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Vordefiniertes_Zusatzfeld_Wert)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblUserRefList)
                 Case clsEnums.eMasterData.BatBase_Beringungszentralen
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Vordefiniertes_Zusatzfeld_Wert)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblUserRefList)
                 Case clsEnums.eMasterData.BatBase_Biotope
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Vordefiniertes_Zusatzfeld_Wert)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblUserRefList)
                 Case clsEnums.eMasterData.Habitat
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Habitate)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblHabitat)
                 Case clsEnums.eMasterData.VorkommenNatürlicherFeinde
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Vordefiniertes_Zusatzfeld_Wert)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblUserRefList)
                 Case clsEnums.eMasterData.GenauigkeitAnzahl
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Vordefiniertes_Zusatzfeld_Wert)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblUserRefList)
                 Case clsEnums.eMasterData.GenauigkeitDatum
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Vordefiniertes_Zusatzfeld_Wert)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblUserRefList)
                 Case clsEnums.eMasterData.FundTyp
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Vordefiniertes_Zusatzfeld_Wert)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblUserRefList)
                 Case clsEnums.eMasterData.Nachweissicherheit
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Vordefiniertes_Zusatzfeld_Wert)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblUserRefList)
                 Case clsEnums.eMasterData.BirdBase_Beobachter_Ausgeschieden
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Vordefiniertes_Zusatzfeld_Wert)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblUserRefList)
                 Case clsEnums.eMasterData.BirdBase_BeringerStatus
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Vordefiniertes_Zusatzfeld_Wert)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblUserRefList)
                 Case clsEnums.eMasterData.BirdBase_Brieftypen
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Vordefiniertes_Zusatzfeld_Wert)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblUserRefList)
                 Case clsEnums.eMasterData.BirdBase_Ringfarbe
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Vordefiniertes_Zusatzfeld_Wert)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblUserRefList)
                 Case clsEnums.eMasterData.BirdBase_Fundursachen
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Vordefiniertes_Zusatzfeld_Wert)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblUserRefList)
                 Case clsEnums.eMasterData.BirdBase_Fundzustand
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Vordefiniertes_Zusatzfeld_Wert)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblUserRefList)
                 Case clsEnums.eMasterData.BirdBase_Mitteilungen
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Vordefiniertes_Zusatzfeld_Wert)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblUserRefList)
                 Case clsEnums.eMasterData.BirdBase_Ringmaterial
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Vordefiniertes_Zusatzfeld_Wert)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblUserRefList)
                 Case clsEnums.eMasterData.BirdBase_AliasTyp
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Vordefiniertes_Zusatzfeld_Wert)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblUserRefList)
                 Case clsEnums.eMasterData.BirdBase_BStatus_1
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Vordefiniertes_Zusatzfeld_Wert)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblUserRefList)
                 Case clsEnums.eMasterData.BirdBase_BStatus_2
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Vordefiniertes_Zusatzfeld_Wert)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblUserRefList)
                 Case clsEnums.eMasterData.BirdBase_BStatus_3
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Vordefiniertes_Zusatzfeld_Wert)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblUserRefList)
                 Case clsEnums.eMasterData.BirdBase_BStatus_4
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Vordefiniertes_Zusatzfeld_Wert)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblUserRefList)
                 Case clsEnums.eMasterData.BirdBase_Sonderkennzeichen_Art
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Vordefiniertes_Zusatzfeld_Wert)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblUserRefList)
                 Case clsEnums.eMasterData.BirdBase_Sonderkennzeichen_Inhalt
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Vordefiniertes_Zusatzfeld_Wert)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblUserRefList)
                 Case clsEnums.eMasterData.BirdBase_Fundstatus
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Vordefiniertes_Zusatzfeld_Wert)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblUserRefList)
                 Case clsEnums.eMasterData.BirdBase_Verifikation_Ring
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Vordefiniertes_Zusatzfeld_Wert)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblUserRefList)
                 Case clsEnums.eMasterData.BirdBase_Verweistyp
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Vordefiniertes_Zusatzfeld_Wert)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblUserRefList)
 
                 ' BirdBase_Zentralen has no table of its own; its entries are rows of the
                 ' Beobachter table.
                 Case clsEnums.eMasterData.BirdBase_Zentralen
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Beobachter)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblBeobachter)
                 Case clsEnums.eMasterData.BirdBase_Ringserien
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Ringserien)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblRingserien)
 
                 Case clsEnums.eMasterData.Sprache
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Sprache)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblSprache)
 
                 Case clsEnums.eMasterData.GeographischeEinheiten
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.Geographischeinheiten)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblGeographicItems)
 
                 Case clsEnums.eMasterData.WMS
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.WMS)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblConfigWMS)
                 Case clsEnums.eMasterData.WMTS
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.WMTS)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblConfigWMTS)
 
                 Case clsEnums.eMasterData.FFHLRT
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.FFH_Lebensraumtypen)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblFFHLRT)
 
                 Case clsEnums.eMasterData.FFHKBS
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.ffh_kbs)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblFFHKBS)
 
                 Case clsEnums.eMasterData.FFHKBSLRT
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.ffhkbs2lrt)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblFFHKBSLRT)
 
                 Case clsEnums.eMasterData.WorkerItems
-                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.WorkerItems)
+                    Return New NORNERIO.MultiBaseCS.Tables.clsTable(Tables.clsTables.eTables.tblWorkerItems)
 
                 ' Returning Nothing here is what the other properties rely on for unmapped types.
                 Case Else

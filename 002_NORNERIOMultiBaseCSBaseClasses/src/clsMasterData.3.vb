@@ -17,11 +17,6 @@ Partial Public Class clsMasterData
     Private _IsJoinArtenTypen As Boolean = False
     Private _IsJoinArtenSecundum As Boolean = False
     Private _MaxRows As Integer = 100
-    ''' <summary>
-    ''' Hidden from debugger variable windows. Its value can still be read in code.
-    ''' </summary>
-    <DebuggerBrowsable(DebuggerBrowsableState.Never)>
-    Private _LastQueryString As String = ""
 #End Region
 
 #Region " Properties"

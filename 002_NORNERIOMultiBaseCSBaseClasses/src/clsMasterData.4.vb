@@ -114,12 +114,12 @@ Partial Public Class clsMasterData
                             If lFlagASBShouldBeShown Then
 
                                 'Bundesland bei ASB_DE ausgeben:
-                                If lDataRow("Bundesland") = 0 Or lDataRow("Bundesland") = eBundeslaender.Bundesland_Unbekannt Or lDataRow("Bundesland") = _App.System.Bundesland Then
+                                If lDataRow("Bundesland") = 0 Or lDataRow("Bundesland") = eBundeslaender.Deutschland Or lDataRow("Bundesland") = _App.System.Bundesland Then
                                     ' Rows with Bundesland_Unbekannt get the key suffix "_20016"
                                     ' and the caption suffix " (Deutschland)". For example,
                                     ' ID_Referenz 5 gives the column "ASB_5_20016" with the
                                     ' caption "ASB: <ArtenDetailTyp> (Deutschland)".
-                                    If lDataRow("Bundesland") = eBundeslaender.Bundesland_Unbekannt Then
+                                    If lDataRow("Bundesland") = eBundeslaender.Deutschland Then
                                         _AllFields.AddItemToCollection("ASB_" & lDataRow("ID_Referenz") & "_20016")
                                         _ColumnCaptions.Add("ASB_" & lDataRow("ID_Referenz") & "_20016", "ASB: " & lDataRow("ArtenDetailTyp") & " (Deutschland)")
                                     Else

@@ -2431,7 +2431,7 @@ Partial Public Class clsMasterData
 
           ' Tabelle is added after loading and filled from ID_TableType. A DBNull type counts as
           ' "1". Values other than 1 to 3 leave Tabelle DBNull.
-          Me._Dataset.Tables(0).Columns.Add("Tabelle", Type.GetType("System.String"))
+          Me._Dataset.Tables(0).Columns.Add("Tabelle", System.Type.GetType("System.String"))
           ' Each row gets a table text from its type.
           For Each rws As System.Data.DataRow In Me._Dataset.Tables(0).Rows
             ' A DBNull ID_TableType counts as "1".
@@ -2648,7 +2648,7 @@ Partial Public Class clsMasterData
               ' The numeric auth type is kept next to its text.
               rnw.Item("ID_AuthType") = CType(m.Value, Global.GMap.Net.MapProviders.WMTSProvider).AuthType
               Select Case CType(m.Value, Global.GMap.Net.MapProviders.WMTSProvider).AuthType
-                Case Global.GMap.Net.clsFunctions.eAuthType.PasswordProtected
+                Case Global.GMap.NET.MapProviders.eAuthType.PasswordProtected
                   ' Only PasswordProtected gets a display text.
                   rnw.Item("AuthType") = "Kennwortgeschützt"
                 Case Else

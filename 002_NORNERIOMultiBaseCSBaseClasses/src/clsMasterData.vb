@@ -26,7 +26,7 @@ Partial Public Class clsMasterData
 #Region "2020"
 #Region "Karte"
 
-  Public ReadOnly Property LastQueryString As String
+  Public ReadOnly Property LastQueryString As String = ""
 
   ''' <summary>
   ''' A value is stored and returned only for the species types and GeographischeEinheiten. For

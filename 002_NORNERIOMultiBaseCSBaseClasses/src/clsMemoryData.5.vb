@@ -71,6 +71,8 @@ Partial Public Class clsMemoryData
         DataAccuracy = 63
         Detailfelder = 64
         NachweisGenauigkeit = 65
+        Collections_BeiTrap_Regionen_List = 66
+        Territorienbezeichnung = 67
     End Enum
 #End Region
 

@@ -84,6 +84,8 @@ Public Class clsOptionen
         ''' bounded by Max will leave the new section out.
         ''' </summary>
         Max = 26
+        Listenspalten = 27 : KartenExportEinstellungen = 28
+        Barrierefreiheit = 29
     End Enum
 
     ''' <summary>

@@ -85,13 +85,13 @@ Public Class clsOrtShapeData
             Try
                 Select Case _FieldType
                     ' Returns Nothing when the stored text is not a number.
-                    Case eShapeFieldType.IntegerNotNumeric
+                    Case eShapeFieldType.IntegerField
                         If IsNumber(_Value) Then
                             Return CInt(_Value)
                         Else
                             Return Nothing
                         End If
-                    Case eShapeFieldType.DoubleNotNumeric
+                    Case eShapeFieldType.DoubleField
                         If IsNumber(_Value) Then
                             ' Points become commas before CDbl_DE, so a stored "1.5" is passed
                             ' as "1,5".
@@ -113,7 +113,7 @@ Public Class clsOrtShapeData
                 ' For numeric types, input that IsNumber rejects is ignored without flagging a
                 ' change.
                 Select Case _FieldType
-                    Case eShapeFieldType.DoubleNotNumeric
+                    Case eShapeFieldType.DoubleField
                         If IsNumber(value.ToString.Trim) Then
                             If IsNumber(_Value) Then
                                 ' Values are compared as numbers, so "1.50" over a stored
@@ -127,7 +127,7 @@ Public Class clsOrtShapeData
                                 _Value = value.ToString.Trim
                             End If
                         End If
-                    Case eShapeFieldType.IntegerNotNumeric
+                    Case eShapeFieldType.IntegerField
                         If IsNumber(value.ToString.Trim) Then
                             If IsNumber(_Value) Then
                                 If CInt(_Value) <> CInt(value.ToString.Trim) Then

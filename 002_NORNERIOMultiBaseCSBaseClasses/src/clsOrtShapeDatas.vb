@@ -208,13 +208,13 @@ Public Class clsOrtShapeDatas
                 ' every other type is stored as string.
                 Select Case oColumn.DataType.Name
                     Case "Double"
-                        oGeometrieShapeData.FieldType = clsFunctions.eShapeFieldType.Double___2
+                        oGeometrieShapeData.FieldType = NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.DoubleField
                     Case "Integer", "Int16", "Int32", "Int64"
-                        oGeometrieShapeData.FieldType = clsFunctions.eShapeFieldType.Integer__1
+                        oGeometrieShapeData.FieldType = NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.IntegerField
                     Case "Boolean", "Byte"
-                        oGeometrieShapeData.FieldType = clsFunctions.eShapeFieldType.Integer__1
+                        oGeometrieShapeData.FieldType = NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.IntegerField
                     Case Else
-                        oGeometrieShapeData.FieldType = clsFunctions.eShapeFieldType.String___3
+                        oGeometrieShapeData.FieldType = NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.StringField
                 End Select
                 ' DBNull is stored as "".
                 oGeometrieShapeData.FieldValue = NZ(oFeature.DataRow.Item(oColumn.ColumnName), "")

@@ -175,7 +175,7 @@ Public Class clsOverviewMapLayerProperties
 	<DesignOnly(False)> _
 	<DisplayName("Diagramm-Farbe")> _
 	<Description("Diagramm-Farbe")> _
-	<TypeConverter(GetType(EnumDescConverter))> _
+	<TypeConverter(GetType(NORNERIO.Standard.GIS.EnumDescConverter))> _
 	Public Property Diagramm_Farbe() As eTortendiagrammColor
 		Get
 			Return _ZeitraumIcon
@@ -201,7 +201,7 @@ Public Class clsOverviewMapLayerProperties
        <DesignOnly(False)> _
        <DisplayName("Zeitraum 1: Icon-Größe")> _
        <Description("Zeitraum 1: Icon-Größe")> _
-       <TypeConverter(GetType(EnumDescConverter))> _
+       <TypeConverter(GetType(NORNERIO.Standard.GIS.EnumDescConverter))> _
        Public Property Zeitraum_1_Icon_Groesse() As eFundpunkteSize
            Get
                ' unbestimmt is replaced by a default on read and kept in the field, so the
@@ -227,7 +227,7 @@ Public Class clsOverviewMapLayerProperties
        <DesignOnly(False)> _
        <DisplayName("Zeitraum 2: Icon-Größe")> _
        <Description("Zeitraum 2: Icon-Größe")> _
-       <TypeConverter(GetType(EnumDescConverter))> _
+       <TypeConverter(GetType(NORNERIO.Standard.GIS.EnumDescConverter))> _
        Public Property Zeitraum_2_Icon_Groesse() As eFundpunkteSize
            Get
                If _Zeitraum_2_IconSize = eFundpunkteSize.unbestimmt Then _Zeitraum_2_IconSize = eFundpunkteSize.Wert4
@@ -250,7 +250,7 @@ Public Class clsOverviewMapLayerProperties
        <DesignOnly(False)> _
        <DisplayName("Zeitraum 3: Icon-Größe")> _
        <Description("Zeitraum 3: Icon-Größe")> _
-       <TypeConverter(GetType(EnumDescConverter))> _
+       <TypeConverter(GetType(NORNERIO.Standard.GIS.EnumDescConverter))> _
        Public Property Zeitraum_3_Icon_Groesse() As eFundpunkteSize
            Get
                If _Zeitraum_3_IconSize = eFundpunkteSize.unbestimmt Then _Zeitraum_3_IconSize = eFundpunkteSize.Wert3
@@ -272,7 +272,7 @@ Public Class clsOverviewMapLayerProperties
        <DesignOnly(False)> _
        <DisplayName("Zeitraum 4: Icon-Größe")> _
        <Description("Zeitraum 4: Icon-Größe")> _
-       <TypeConverter(GetType(EnumDescConverter))> _
+       <TypeConverter(GetType(NORNERIO.Standard.GIS.EnumDescConverter))> _
        Public Property Zeitraum_4_Icon_Groesse() As eFundpunkteSize
            Get
                If _Zeitraum_4_IconSize = eFundpunkteSize.unbestimmt Then _Zeitraum_4_IconSize = eFundpunkteSize.Wert2
@@ -296,7 +296,7 @@ Public Class clsOverviewMapLayerProperties
        <DesignOnly(False)> _
        <DisplayName("Zeitraum (ohne Datum): Icon-Größe")> _
        <Description("Zeitraum (ohne Datum): Icon-Größe")> _
-       <TypeConverter(GetType(EnumDescConverter))> _
+       <TypeConverter(GetType(NORNERIO.Standard.GIS.EnumDescConverter))> _
        Public Property Zeitraum_0_Icon_Groesse() As eFundpunkteSize
            Get
                If _Zeitraum_0_IconSize = eFundpunkteSize.unbestimmt Then _Zeitraum_0_IconSize = eFundpunkteSize.Wert1
@@ -318,7 +318,7 @@ Public Class clsOverviewMapLayerProperties
        <DesignOnly(False)> _
        <DisplayName("Zeitraum 1: Icon")> _
        <Description("Zeitraum 1: Icon")> _
-       <TypeConverter(GetType(EnumDescConverter))> _
+       <TypeConverter(GetType(NORNERIO.Standard.GIS.EnumDescConverter))> _
        Public Property Zeitraum_1_Icon() As eFundpunkte
            Get
                Return _Zeitraum_1_Icon
@@ -340,7 +340,7 @@ Public Class clsOverviewMapLayerProperties
        <DesignOnly(False)> _
        <DisplayName("Zeitraum 2: Icon")> _
        <Description("Zeitraum 2: Icon")> _
-       <TypeConverter(GetType(EnumDescConverter))> _
+       <TypeConverter(GetType(NORNERIO.Standard.GIS.EnumDescConverter))> _
        Public Property Zeitraum_2_Icon() As eFundpunkte
            Get
                Return _Zeitraum_2_Icon
@@ -362,7 +362,7 @@ Public Class clsOverviewMapLayerProperties
        <DesignOnly(False)> _
        <DisplayName("Zeitraum 3: Icon")> _
        <Description("Zeitraum 3: Icon")> _
-       <TypeConverter(GetType(EnumDescConverter))> _
+       <TypeConverter(GetType(NORNERIO.Standard.GIS.EnumDescConverter))> _
        Public Property Zeitraum_3_Icon() As eFundpunkte
            Get
                Return _Zeitraum_3_Icon
@@ -383,7 +383,7 @@ Public Class clsOverviewMapLayerProperties
        <DesignOnly(False)> _
        <DisplayName("Zeitraum 4: Icon")> _
        <Description("Zeitraum 4: Icon")> _
-       <TypeConverter(GetType(EnumDescConverter))> _
+       <TypeConverter(GetType(NORNERIO.Standard.GIS.EnumDescConverter))> _
        Public Property Zeitraum_4_Icon() As eFundpunkte
 
            Get
@@ -405,7 +405,7 @@ Public Class clsOverviewMapLayerProperties
        <DesignOnly(False)> _
        <DisplayName("Zeitraum (ohne Datum): Icon")> _
        <Description("Zeitraum (ohne Datum): Icon")> _
-       <TypeConverter(GetType(EnumDescConverter))> _
+       <TypeConverter(GetType(NORNERIO.Standard.GIS.EnumDescConverter))> _
        Public Property Zeitraum_0_Icon() As eFundpunkte
            Get
                Return _Zeitraum_0_Icon
@@ -497,7 +497,7 @@ Public Class clsOverviewMapLayerProperties
        <DesignOnly(False)> _
        <DisplayName("Icon-Größe")> _
        <Description("Icon-Größe")> _
-       <TypeConverter(GetType(EnumDescConverter))> _
+       <TypeConverter(GetType(NORNERIO.Standard.GIS.EnumDescConverter))> _
        Public Property Icon_Groesse() As eFundpunkteSize
            Get
                ' A negative size is replaced by Wert2 on read and kept in the field.
@@ -524,7 +524,7 @@ Public Class clsOverviewMapLayerProperties
        <DesignOnly(False)> _
        <DisplayName("Icon-Farbe")> _
        <Description("Icon-Farbe")> _
-       <TypeConverter(GetType(EnumDescConverter))> _
+       <TypeConverter(GetType(NORNERIO.Standard.GIS.EnumDescConverter))> _
        Public Property Icon_Farbe() As eFundpunkte
            Get
                ' Unbestimmt is mapped to Fundpunkt_unbestimmt on read and kept in the field.
@@ -1445,7 +1445,7 @@ Public Class clsOverviewMapLayerProperties
            End If
            ' Label font and colour are shown only for Rasterkarte and Artenzahlkarte.
            Select Case MapType
-               Case clsEnums.eMapType.Rasterkarte, clsEnums.eMapType.Artenzahlkarte
+               Case clsEnums.eMapType.Anzahl_Beobachtungen, clsEnums.eMapType.Anzahl_Arten
 
                Case Else
                    l.Add("Schriftart")

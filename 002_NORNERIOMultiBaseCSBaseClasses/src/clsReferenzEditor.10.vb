@@ -195,7 +195,7 @@ Partial Public Class clsReferenzEditor
         ' ID_Untergruppe. An ID_Gruppe of 0 is written as NULL, and a negative ID_Gruppe leaves
         ' the column unchanged.
         Select Case oNewParentData.Table
-            Case clsTables.eTables.ArtenData
+            Case clsTables.eTables.tblArten
                 Command.Append("UPDATE tblArten SET ID_Parent=" & oNewParentData.ID_Art & ",")
                 Command.Append("ID_Kategorie = " & oNewParentData.ID_Kategorie & ",")
                 If oNewParentData.ID_Gruppe > 0 Then Command.Append("ID_Gruppe = " & oNewParentData.ID_Gruppe & ",")
@@ -203,14 +203,14 @@ Partial Public Class clsReferenzEditor
 
                 Command.Append("SystemCode = '" & sNewSystemCode & "',Flag_Sync=0 ")
                 Command.Append("WHERE ID_Art=" & oData.ID_Art)
-            Case clsTables.eTables.Kategorie
+            Case clsTables.eTables.tblKategorie
                 Command.Append("UPDATE tblArten SET ID_Parent=NULL,")
                 Command.Append("ID_Kategorie = " & oNewParentData.ID_Kategorie & ",")
                 Command.Append("ID_Gruppe = NULL,")
                 Command.Append("ID_Untergruppe = NULL,")
                 Command.Append("SystemCode = '" & sNewSystemCode & "',Flag_Sync=0 ")
                 Command.Append("WHERE ID_Art=" & oData.ID_Art)
-            Case clsTables.eTables.Gruppe
+            Case clsTables.eTables.tblArtengruppen
                 Command.Append("UPDATE tblArten SET ID_Parent=NULL,")
                 Command.Append("ID_Kategorie = " & oNewParentData.ID_Kategorie & ",")
                 If oNewParentData.ID_Gruppe > 0 Then Command.Append("ID_Gruppe = " & oNewParentData.ID_Gruppe & ",")
@@ -286,32 +286,34 @@ Partial Public Class clsReferenzEditor
     Public Function Arten_Table(ByVal Table As eArtenTables) As clsTable
         Select Case Table
             Case eArtenTables.ArtData
-                Return DataBase_Tables.Table(clsTables.eTables.ArtenData)
+                Return DataBase_Tables.Table(clsTables.eTables.tblArten)
             Case eArtenTables.ArtenDetailReferenz
-                Return DataBase_Tables.Table(clsTables.eTables.ArtenReferenz)
+                Return DataBase_Tables.Table(clsTables.eTables.tblArtenDetailReferenz)
             Case eArtenTables.ArtenDetailTyp
-                Return DataBase_Tables.Table(clsTables.eTables.ArtenDetailTyp)
+                Return DataBase_Tables.Table(clsTables.eTables.tblArtenDetailTyp)
             Case eArtenTables.ArtenMemoData
-                Return DataBase_Tables.Table(clsTables.eTables.ArtenMemoDaten)
+                Return DataBase_Tables.Table(clsTables.eTables.tblArtenMemos)
             Case eArtenTables.ArtenMemoDataBundesland
-                Return DataBase_Tables.Table(clsTables.eTables.ArtenMemoDatenBundesland)
+                Return DataBase_Tables.Table(clsTables.eTables.tblArtenMemosBundesland)
             Case eArtenTables.ArtenPhaenogrammTyp
-                Return DataBase_Tables.Table(clsTables.eTables.ArtenPhaenogrammTyp)
+                Return DataBase_Tables.Table(clsTables.eTables.tblArtenPhaenogrammTyp)
             Case eArtenTables.ArtenSecundum
-                Return DataBase_Tables.Table(clsTables.eTables.ArtenSecundum)
+                Return DataBase_Tables.Table(clsTables.eTables.tblArtenSecundum)
             Case eArtenTables.ArtenTyp
-                Return DataBase_Tables.Table(clsTables.eTables.ArtenTyp)
+                Return DataBase_Tables.Table(clsTables.eTables.tblArtenTyp)
         End Select
         Return Nothing
     End Function
     Public Function List_AddJoinFieldArtenNamen(ByVal Table As clsTable) As Boolean
         Select Case Table.Table
-            Case clsTables.eTables.TaxaPhaenogrammFoto
+            Case clsTables.eTables.tblArtenImages
                 Return True
-            Case clsTables.eTables.FFHLRTArten
+            Case clsTables.eTables.tblFFHLRTArten
                 Return True
+#If False Then ' kartenFilter: no such table in this schema (008 clsTables.eTables)
             Case clsTables.eTables.kartenFilter
                 Return True
+#End If
         End Select
 
         Return False
@@ -319,10 +321,14 @@ Partial Public Class clsReferenzEditor
     End Function
     Public Function List_AddJoinFieldLRTNamen(ByVal Table As clsTable) As Boolean
         Select Case Table.Table
+#If False Then ' ArtenNatura2000Mapping: no such table in this schema (008 clsTables.eTables)
             Case clsTables.eTables.ArtenNatura2000Mapping
                 Return True
+#End If
+#If False Then ' ArtenSchutzListen: no such table in this schema (008 clsTables.eTables)
             Case clsTables.eTables.ArtenSchutzListen
                 Return True
+#End If
         End Select
 
         Return False
@@ -381,7 +387,7 @@ Partial Public Class clsReferenzEditor
         With ArtNode
             ' Marking the node as ArtenData makes Arten_SetNewParent treat it as a taxon parent
             ' and set ID_Parent.
-            .Table = clsTables.eTables.ArtenData
+            .Table = clsTables.eTables.tblArten
             .ID_Kategorie = NZ(ds.Tables(0).Rows(0).Item("ID_Kategorie"), 0)
             .ID_Gruppe = NZ(ds.Tables(0).Rows(0).Item("ID_Gruppe"), 0)
             .ID_Art = NZ(ds.Tables(0).Rows(0).Item("ID_Art"), 0)

@@ -26,7 +26,7 @@ Partial Public Class clsReferenzEditor
 		Dim objREST_RoteListe As clsREST_RoteListe
 
 		Dim objRedlistData As DataTable
-		Dim objListsearch As New frmListSearch("", "")
+		Dim objListsearch As New NORNERIO.Standard.Components.Forms.DevEx.frmListSearch("", "")
 
 		Dim RedListItems As Dictionary(Of Integer, clsREST_RoteListe.udtRedListItem)
 
@@ -231,7 +231,7 @@ Partial Public Class clsReferenzEditor
 					Me.Do_AddImportError(lngID_Art, "Artbezeichnung", objRedListItem.Value.Art_Wissenschaftlich, "Keine gültige Artbezeichnung vorhanden.")
 					Continue For
 				Else
-					If Me.Application.NetObjects.Functions(lngID_Art) Then
+					If Me.Application.NetObjects.Functions.IsDummyArt(lngID_Art) Then
 						Continue For
 					End If
 

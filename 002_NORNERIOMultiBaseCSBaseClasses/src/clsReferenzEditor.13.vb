@@ -267,7 +267,7 @@ Partial Public Class clsReferenzEditor
    Public Function Do_SetList(ByVal Type As eTables, Optional ByVal ID_UF As Integer = 0, Optional ByVal ID_Biotop As Integer = 0) As Boolean
 
       ' User is not handled as an editable list.
-      If Type = eTables.User Then Return False
+      If Type = eTables.tblUser Then Return False
 
       ' A user-field ID wins over a biotop ID. Because the biotop ID is set to 0 here, the
       ' second check is skipped.

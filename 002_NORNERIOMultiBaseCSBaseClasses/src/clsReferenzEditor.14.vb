@@ -45,26 +45,33 @@ Partial Public Class clsReferenzEditor
                     _DataSet = Application.NetObjects.Access.GetDataSet(DataBase.Connection,
                                                                         "SELECT * FROM tblBiotopReferenz WHERE ID_Biotop=" & List_ID_Biotop, 0, False, Nothing, True, 0)
                 End If
+#If False Then ' tblBiotopArten: no such table in this schema (008 clsTables.eTables)
             Case clsTables.eTables.tblBiotopArten
                 _DataSet = Application.NetObjects.Access.GetDataSet(DataBase.Connection,
                                                                     "SELECT " & List_Table.TableName & ".*, tblArten.Art_Deutsch AS Art_Deutsch, tblArten.Art_Wissenschaftlich AS Art_Wissenschaftlich, tblArten.Autor AS Autor " &
                                                                     "FROM " & List_Table.TableName & " LEFT OUTER JOIN tblArten ON " & List_Table.TableName & ".ID_Art=tblArten.ID_Art " &
                                                                     "WHERE (" & List_Table.TableName & ".Flag_Deleted IS NULL OR " & List_Table.TableName & ".Flag_Deleted=0) AND ID_Projekt=1", 0, False, Nothing, False, 0)
-            Case clsTables.eTables.tblLRTArtenFFH
+#End If
+            Case clsTables.eTables.tblFFHLRTArten
                 _DataSet = Application.NetObjects.Access.GetDataSet(DataBase.Connection,
                                                                     "SELECT " & List_Table.TableName & ".*, tblArten.Art_Deutsch AS Art_Deutsch, tblArten.Art_Wissenschaftlich AS Art_Wissenschaftlich, tblArten.Autor AS Autor " &
                                                                     "FROM " & List_Table.TableName & " LEFT OUTER JOIN tblFFHKBS ON " & List_Table.TableName & ".ID_KBS=tblFFHKBS.ID_KBS LEFT OUTER JOIN tblArten ON tblFFHKBS.ID_Art=tblArten.ID_Art " &
                                                                     "WHERE (" & List_Table.TableName & ".Flag_Deleted IS NULL OR " & List_Table.TableName & ".Flag_Deleted=0)", 0, False, Nothing, False, 0)
+#If False Then ' tblLRTKriterien: no such table in this schema (008 clsTables.eTables)
             Case clsTables.eTables.tblLRTKriterien
                 _DataSet = Application.NetObjects.Access.GetDataSet(DataBase.Connection,
                                                                     "SELECT " & List_Table.TableName & ".*, tblFFHLRT.Bezeichnung AS LRT_Bezeichnung, tblFFHLRT.CodeFFH AS LRT_CodeFFH " &
                                                                     "FROM " & List_Table.TableName & " LEFT OUTER JOIN tblFFHLRT ON " & List_Table.TableName & ".ID_LRT=tblFFHLRT.ID_LRT " &
                                                                     "WHERE " & List_Table.TableName & ".Flag_Deleted IS NULL OR " & List_Table.TableName & ".Flag_Deleted=0", 0, False, Nothing, False, 0)
+#End If
+#If False Then ' tblLRTKriterienArt: no such table in this schema (008 clsTables.eTables)
             Case clsTables.eTables.tblLRTKriterienArt
                 _DataSet = Application.NetObjects.Access.GetDataSet(DataBase.Connection,
                                                                     "SELECT " & List_Table.TableName & ".*, tblFFHLRT.Bezeichnung AS LRT_Bezeichnung, tblFFHLRT.CodeFFH AS LRT_CodeFFH " &
                                                                     "FROM " & List_Table.TableName & " LEFT OUTER JOIN tblFFHKBSLRT ON " & List_Table.TableName & ".ID_KBSLRT=tblFFHKBSLRT.ID_KBSLRT LEFT OUTER JOIN tblFFHLRT ON tblFFHKBSLRT.ID_LRT=tblFFHLRT.ID_LRT " &
                                                                     "WHERE " & List_Table.TableName & ".Flag_Deleted IS NULL OR " & List_Table.TableName & ".Flag_Deleted=0", 0, False, Nothing, False, 0)
+#End If
+#If False Then ' tblReferenzFlaechen: no such table in this schema (008 clsTables.eTables)
             Case clsTables.eTables.tblReferenzFlaechen
                 Select Case Application.NetObjects.Access.DBMS(DataBase.Connection)
                     Case Enums.eDBMS.eSQLServer
@@ -80,6 +87,7 @@ Partial Public Class clsReferenzEditor
                                                                          "FROM " & List_Table.TableName & " " &
                                                                       "WHERE Flag_Deleted IS NULL OR Flag_Deleted=0", 0, False, Nothing, False, 0)
                 End Select
+#End If
         End Select
 
         If _DataSet Is Nothing Then
@@ -100,9 +108,11 @@ Partial Public Class clsReferenzEditor
 
 
         Select Case List_Table.Table
+#If False Then ' tblBiotopArten: no such table in this schema (008 clsTables.eTables)
             Case clsTables.eTables.tblBiotopArten
                 ' Removed from the table so it cannot be read or set through Item_SetValue.
                 If _DataSet.Tables(0).Columns.Contains("ID_Projekt") = True Then _DataSet.Tables(0).Columns.Remove("ID_Projekt")
+#End If
         End Select
 
     End Sub
@@ -179,7 +189,7 @@ Partial Public Class clsReferenzEditor
         Select Case FieldName.Trim.ToLower
             Case "Flag_Visible".ToLower
                 Select Case List_Table.Table
-                    Case clsTables.eTables.tblUserRef
+                    Case clsTables.eTables.tblUserRefList
                     Case Else
                         Return False
                 End Select
@@ -248,9 +258,9 @@ Partial Public Class clsReferenzEditor
         Select Case List_Table.Table
             ' Cached species data for the edited table is cleared whether or not the store
             ' succeeded.
-            Case clsTables.eTables.tblArtenReferenz
+            Case clsTables.eTables.tblArtenDetailReferenz
                 If _DataSets_Art.ContainsKey(eArtenTables.ArtenDetailReferenz) Then _DataSets_Art.Remove(eArtenTables.ArtenDetailReferenz)
-            Case clsTables.eTables.tblUserRef
+            Case clsTables.eTables.tblUserRefList
                 If _DataSets_Art.ContainsKey(eArtenTables.ArtenDetailTyp) Then _DataSets_Art.Remove(eArtenTables.ArtenDetailTyp)
         End Select
 
@@ -287,7 +297,7 @@ Partial Public Class clsReferenzEditor
                 ' appends nothing, so the column is left out of the insert.
                 Case "Autor".ToLower
                     Select Case oTable.Table
-                        Case clsTables.eTables.tblReferenzLiteratur
+                        Case clsTables.eTables.tblLiteratur
                             If oSQL_Fields.Length > 0 Then oSQL_Fields.Append(",")
                             oSQL_Fields.Append(oDC.ColumnName)
                             If oSQL_Values.Length > 0 Then oSQL_Values.Append(",")
@@ -295,7 +305,7 @@ Partial Public Class clsReferenzEditor
                                 Case Enums.eDBMS.eSQLServerCompact, Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServer
                                     ' On SQL Server, Unicode columns get the N prefix. Quotes are
                                     ' doubled in all cases, so l'eau becomes 'l''eau'.
-                                    If clsFunctions.IsUnicodeField(List_Table.TableName, oDC.ColumnName) = True Then
+                                    If Tables.clsFunctions.IsUnicodeField(List_Table.TableName, oDC.ColumnName) = True Then
                                         oSQL_Values.Append("N'" & Item_GetValue(oDC.ColumnName).Trim.Replace("'", "''") & "'")
                                     Else
                                         oSQL_Values.Append("'" & Item_GetValue(oDC.ColumnName).Trim.Replace("'", "''") & "'")
@@ -335,7 +345,7 @@ Partial Public Class clsReferenzEditor
                     oSQL_Fields.Append(oDC.ColumnName)
                     If oSQL_Values.Length > 0 Then oSQL_Values.Append(",")
                     Select Case List_Table.Table
-                        Case clsTables.eTables.tblUserRef
+                        Case clsTables.eTables.tblUserRefList
                             Select Case Item_GetValue(oDC.ColumnName)
                                 Case "1", "true", "ja", "on"
                                     oSQL_Values.Append("1")
@@ -389,7 +399,7 @@ Partial Public Class clsReferenzEditor
                         ' Text is trimmed, and an empty value is inserted as '' rather than NULL.
                         Select Case Application.NetObjects.Access.DBMS(DataBase.Connection)
                             Case Enums.eDBMS.eSQLServerCompact, Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServer
-                                If clsFunctions.IsUnicodeField(List_Table.TableName, oDC.ColumnName) = True Then
+                                If Tables.clsFunctions.IsUnicodeField(List_Table.TableName, oDC.ColumnName) = True Then
                                     oSQL_Values.Append("N'" & Item_GetValue(oDC.ColumnName).Trim.Replace("'", "''") & "'")
                                 Else
                                     oSQL_Values.Append("'" & Item_GetValue(oDC.ColumnName).Trim.Replace("'", "''") & "'")
@@ -404,11 +414,13 @@ Partial Public Class clsReferenzEditor
         ' Matches the ID_Projekt=1 filter used when loading tblBiotopArten, so the new row appears
         ' in the reloaded list.
         Select Case oTable.Table
+#If False Then ' tblBiotopArten: no such table in this schema (008 clsTables.eTables)
             Case clsTables.eTables.tblBiotopArten
                 If oSQL_Fields.Length > 0 Then oSQL_Fields.Append(",")
                 oSQL_Fields.Append("ID_Projekt")
                 If oSQL_Values.Length > 0 Then oSQL_Values.Append(",")
                 oSQL_Values.Append("1")
+#End If
         End Select
 
         sSQL = "INSERT INTO " & List_Table.TableName & " (" & oSQL_Fields.ToString & ") " &

@@ -49,7 +49,7 @@ Partial Public Class clsReferenzEditor
                         'Achtung DBMS angleichen
                         Select Case Me.Application.NetObjects.Access.DBMS(DataBase.Connection)
                             Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServerCompact, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
-                                If clsFunctions.IsUnicodeField(List_Table.TableName, l_column.ColumnName) Then
+                                If Tables.clsFunctions.IsUnicodeField(List_Table.TableName, l_column.ColumnName) Then
                                     l_SQL.Append("N'" & Item_GetValue(l_column.ColumnName).Trim.Replace("'", "''") & "'")
                                 Else
                                     l_SQL.Append("'" & Item_GetValue(l_column.ColumnName).Trim.Replace("'", "''") & "'")
@@ -62,7 +62,7 @@ Partial Public Class clsReferenzEditor
                 ' Flag_Visible=1 on save.
                 Case "Flag_Visible".ToLower
                     Select Case Me.List_Table.Table
-                        Case clsTables.eTables.ArtData
+                        Case clsTables.eTables.tblArten
                             'Für die Artendaten ist dieses Flag die Synconisation der Flag_Visible Werte der Arten! 
                             If l_SQL.Length > 0 Then l_SQL.Append(",")
                             Dim l_value As String = Me.Item_GetValue(l_column.ColumnName)
@@ -146,7 +146,7 @@ Partial Public Class clsReferenzEditor
                         'Text
                         Select Case Me.Application.NetObjects.Access.DBMS(DataBase.Connection)
                             Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServerCompact, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
-                                If clsFunctions.IsUnicodeField(List_Table.TableName, l_column.ColumnName) Then
+                                If Tables.clsFunctions.IsUnicodeField(List_Table.TableName, l_column.ColumnName) Then
                                     l_SQL.Append("N'" & Item_GetValue(l_column.ColumnName).Trim.Replace("'", "''") & "'")
                                 Else
                                     l_SQL.Append("'" & Item_GetValue(l_column.ColumnName).Trim.Replace("'", "''") & "'")
@@ -262,7 +262,7 @@ Partial Public Class clsReferenzEditor
                     Select Case Me.List_Table.Table
                         ' This case is empty so that, for art data, Flag_Visible reaches the
                         ' type mapping. For other tables it is hidden.
-                        Case clsTables.eTables.ArtData
+                        Case clsTables.eTables.tblArten
                         Case Else
                             Continue For
                     End Select

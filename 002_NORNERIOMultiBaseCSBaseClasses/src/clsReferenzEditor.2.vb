@@ -255,7 +255,7 @@ Partial Public Class clsReferenzEditor
 
         Dim dialog As New OpenFileDialog
 
-        Dim fList As NORNERIO.Standard.Components.Forms.frmListSearch
+        Dim fList As NORNERIO.Standard.Components.Forms.DevEx.frmListSearch
         Dim ds As DataSet
         Dim strColumnen As New List(Of String)
         Dim strShapeFile As String = ""
@@ -313,7 +313,7 @@ Partial Public Class clsReferenzEditor
         ds = Application.NetObjects.Access.GetDataSet(DataBase.Connection, "SELECT ID_URef AS ID_URef, ItemValue AS ItemValue FROM tblUserRefList WHERE ID_UF=102 ORDER BY ItemValue")
         If ds Is Nothing Then Return
 
-        fList = New Standard.Components.Forms.frmListSearch("", "")
+        fList = New NORNERIO.Standard.Components.Forms.DevEx.frmListSearch("", "")
         strColumnen.Add("ItemValue")
 
         Application.NetObjects.Functions.SetStyle_ListSearch(fList, Application)

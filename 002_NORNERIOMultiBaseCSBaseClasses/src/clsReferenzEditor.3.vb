@@ -77,7 +77,7 @@ Partial Public Class clsReferenzEditor
                            "ORDER BY tblArten.ID_Art"
             End Select
         End If
-        vDataSet = Me.Application.NetObjects.Access.GetDataSet(Me.DataBase.Connection, vStr, Enums.eGetDataSetBehavior.CreateNewDataSet, False, Nothing, True, 0)
+        vDataSet = Me.Application.NetObjects.Access.GetDataSet(Me.DataBase.Connection, vStr, 0, False, Nothing, True, 0)
         If vDataSet Is Nothing Then Return False
         If vDataSet.Tables(0).Rows.Count = 0 Then Return True
         mProgress = New NORNERIO.Standard.Components.Forms.frmProgress(False)
@@ -129,7 +129,7 @@ Partial Public Class clsReferenzEditor
             vStr = "UPDATE tblArten" & _
                     " SET EUNomen='" & vStr_EUNomen.Replace("'", "''") & "', Flag_Sync=0" & _
                     " WHERE ID_Art=" & vID_Art
-            Me.Application.NetObjects.Access.Execute(Me.DataBase.Connection, vStr, Enums.eExecuteBehavior.NoMessageOnError, Nothing, True)
+            Me.Application.NetObjects.Access.Execute(Me.DataBase.Connection, vStr, 0, Nothing, True)
         Next
         If mProgress IsNot Nothing Then mProgress.CloseProgress()
         If mProgress IsNot Nothing Then mProgress.Dispose()
@@ -147,7 +147,7 @@ Partial Public Class clsReferenzEditor
 
         If Not _DataSets_Art.ContainsKey(eArtenTables.ArtenDetailReferenz) Then
             vStr = "SELECT * FROM tblArtenDetailReferenz"
-            vDataSet = Me.Application.NetObjects.Access.GetDataSet(Me.DataBase.Connection, vStr, Enums.eGetDataSetBehavior.CreateNewDataSet, False, Nothing, True, 0)
+            vDataSet = Me.Application.NetObjects.Access.GetDataSet(Me.DataBase.Connection, vStr, 0, False, Nothing, True, 0)
             _DataSets_Art.Add(eArtenTables.ArtenDetailReferenz, vDataSet)
         End If
         vDataSet = _DataSets_Art(eArtenTables.ArtenDetailReferenz)
@@ -178,7 +178,7 @@ Partial Public Class clsReferenzEditor
         If Not _DataSets_Art.ContainsKey(eArtenTables.ArtenDetailTyp) Then
             vStr = "SELECT * FROM tblArtenDetailTyp WHERE Flag_AllowEdit = 1 And Flag_Visible = 1 And ID_ValueTyp > 0"
 
-            vDataSet = Me.Application.NetObjects.Access.GetDataSet(Me.DataBase.Connection, vStr, Enums.eGetDataSetBehavior.CreateNewDataSet, False, Nothing, True, 0)
+            vDataSet = Me.Application.NetObjects.Access.GetDataSet(Me.DataBase.Connection, vStr, 0, False, Nothing, True, 0)
             _DataSets_Art.Add(eArtenTables.ArtenDetailTyp, vDataSet)
         End If
         vDataSet = _DataSets_Art(eArtenTables.ArtenDetailTyp)
@@ -197,7 +197,7 @@ Partial Public Class clsReferenzEditor
         If Not _DataSets_Art.ContainsKey(eArtenTables.ArtenDetailTyp) Then
             vStr = "SELECT * FROM tblArtenDetailTyp WHERE Flag_AllowEdit=1 And Flag_Visible=1 AND ID_ValueTyp > 0 ORDER BY ArtenDetailTyp"
 
-            vDataSet = Me.Application.NetObjects.Access.GetDataSet(Me.DataBase.Connection, vStr, Enums.eGetDataSetBehavior.CreateNewDataSet, False, Nothing, True, 0)
+            vDataSet = Me.Application.NetObjects.Access.GetDataSet(Me.DataBase.Connection, vStr, 0, False, Nothing, True, 0)
             _DataSets_Art.Add(eArtenTables.ArtenDetailTyp, vDataSet)
         End If
         vDataSet = _DataSets_Art(eArtenTables.ArtenDetailTyp)
@@ -221,7 +221,7 @@ Partial Public Class clsReferenzEditor
 
         If Not _DataSets_Art.ContainsKey(eArtenTables.ArtenPhaenogrammTyp) Then
             vStr = "SELECT * FROM tblArtenPhaenogrammTyp ORDER BY ID_Sort"
-            vDataSet = Me.Application.NetObjects.Access.GetDataSet(Me.DataBase.Connection, vStr, Enums.eGetDataSetBehavior.CreateNewDataSet, False, Nothing, True, 0)
+            vDataSet = Me.Application.NetObjects.Access.GetDataSet(Me.DataBase.Connection, vStr, 0, False, Nothing, True, 0)
             _DataSets_Art.Add(eArtenTables.ArtenPhaenogrammTyp, vDataSet)
         End If
 
@@ -248,7 +248,7 @@ Partial Public Class clsReferenzEditor
         If Not _DataSets_Art.ContainsKey(eArtenTables.ArtenRegionTyp) Then
             vStr = "SELECT * FROM tblArtenRegionTyp ORDER BY ID_Sort"
 
-            vDataSet = Me.Application.NetObjects.Access.GetDataSet(Me.DataBase.Connection, vStr, Enums.eGetDataSetBehavior.CreateNewDataSet, False, Nothing, True, 0)
+            vDataSet = Me.Application.NetObjects.Access.GetDataSet(Me.DataBase.Connection, vStr, 0, False, Nothing, True, 0)
             _DataSets_Art.Add(eArtenTables.ArtenRegionTyp, vDataSet)
         End If
         vDataSet = _DataSets_Art(eArtenTables.ArtenRegionTyp)
@@ -288,7 +288,7 @@ Partial Public Class clsReferenzEditor
         If Not _DataSets_Art.ContainsKey(eArtenTables.ArtenDetails) Then
             vStr = "SELECT tblArtenDetails.*,tblArtenDetailTyp.ID_ValueTyp" & _
                     " FROM tblArtenDetails INNER JOIN tblArtenDetailTyp ON tblArtenDetails.ID_Referenz=tblArtenDetailTyp.ID_Referenz"
-            vDataSet = Me.Application.NetObjects.Access.GetDataSet(Me.DataBase.Connection, vStr, Enums.eGetDataSetBehavior.CreateNewDataSet, False, Nothing, True, 0)
+            vDataSet = Me.Application.NetObjects.Access.GetDataSet(Me.DataBase.Connection, vStr, 0, False, Nothing, True, 0)
             _DataSets_Art.Add(eArtenTables.ArtenDetails, vDataSet)
         End If
         vDataSet = _DataSets_Art(eArtenTables.ArtenDetails)
@@ -323,7 +323,7 @@ Partial Public Class clsReferenzEditor
         Dim vRow As DataRow
         If Not _DataSets_Art.ContainsKey(eArtenTables.ArtenMapping) Then
             vStr = "SELECT ID_ArtenIDMapping as ID_ArtenIDMapping, ID_SubSystem AS ID_SubSystem, SubSystem AS SubSystem, ID_Art_SubSystem AS ID_Art_SubSystem FROM tblArtenIDMapping WHERE ID_Art=" & _ID_Art
-            vDataSet = Me.Application.NetObjects.Access.GetDataSet(Me.DataBase.Connection, vStr, Enums.eGetDataSetBehavior.CreateNewDataSet, False, Nothing, True, 0)
+            vDataSet = Me.Application.NetObjects.Access.GetDataSet(Me.DataBase.Connection, vStr, 0, False, Nothing, True, 0)
             For Each vRow In vDataSet.Tables(0).Rows
                 vRow.Item("SubSystem") = clsEnums.GetEnumDescription(CType(NZ(vRow.Item("ID_SubSystem"), 0), clsEnums.eSubSystem))
             Next
@@ -361,7 +361,7 @@ Partial Public Class clsReferenzEditor
     End Function
 
     Public Function Arten_HasDetails() As Boolean
-        If Me.Application.NetObjects.Access.DCount(Me.DataBase.Connection, "*", "tblArtenDetails", "ID_Art=" & _ID_Art & " AND Flag_Deleted=0", Enums.eDCountBehavior.[Default], Nothing, True) > 0 Then Return True
+        If Me.Application.NetObjects.Access.DCount(Me.DataBase.Connection, "*", "tblArtenDetails", "ID_Art=" & _ID_Art & " AND Flag_Deleted=0", 0, Nothing, True) > 0 Then Return True
         Return False
 
     End Function
@@ -380,7 +380,7 @@ Partial Public Class clsReferenzEditor
                 " AND ID_Art = " & _ID_Art & _
                 " AND (tblArtenDetails.Flag_Deleted=0 OR tblArtenDetails.Flag_Deleted IS NULL)" & _
                 " ORDER BY tblArtenDetailTyp.ID_Sort"
-        vDataSet = Me.Application.NetObjects.Access.GetDataSet(Me.DataBase.Connection, vStr, Enums.eGetDataSetBehavior.CreateNewDataSet, False, Nothing, True, 0)
+        vDataSet = Me.Application.NetObjects.Access.GetDataSet(Me.DataBase.Connection, vStr, 0, False, Nothing, True, 0)
         For Each vRow As DataRow In vDataSet.Tables(0).Rows
             vTyp = NZ(vRow.Item("ID_ValueTyp"), 0)
             Select Case vTyp

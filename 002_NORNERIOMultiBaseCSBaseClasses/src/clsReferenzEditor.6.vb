@@ -151,7 +151,7 @@ Partial Public Class clsReferenzEditor
                 End If
             Next
 
-            oTable = New clsTable(clsTables.eTables.Arten)
+            oTable = New clsTable(clsTables.eTables.tblArten)
 
             oUnicodeFields = oTable.UnicodeFields_Upper
 
@@ -284,7 +284,7 @@ Partial Public Class clsReferenzEditor
 
                 ' Target, Negativnachweis and Nicht kartiert entries are skipped without an error,
                 ' so they never appear in the error list.
-                If Application.NetObjects.Functions.IsZiel(intID_Art) = True Then
+                If Application.NetObjects.Functions.IsDummyArt(intID_Art) = True Then
                     '######################################################================================================================
                     '## Ziel darf nicht bearbeitet werden
                     '######################################################================================================================

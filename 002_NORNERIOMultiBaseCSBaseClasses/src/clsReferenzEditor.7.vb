@@ -43,11 +43,11 @@ Partial Public Class clsReferenzEditor
     ''' it is closed.
     ''' </summary>
     Public Sub ShowImportErrorsForm()
-        Dim frmImportErrors As New NORNERIO.Standard.Components.Forms.frmShowLogs
+        Dim frmImportErrors As New NORNERIO.Standard.Components.Forms.DevEx.frmShowLogs
 
         With frmImportErrors
             .AppTitle = Application.Version.AppTitle
-            .LogType = NORNERIO.Standard.Components.Forms.frmShowLogs.eLogType.Error
+            .LogType = NORNERIO.Standard.Components.Forms.DevEx.frmShowLogs.eLogType.Import_Errors
             .LogItems = _ImportErrors
             .HasTransaction = True
 
@@ -101,7 +101,7 @@ Partial Public Class clsReferenzEditor
         End With
 
         ' erstellt die neue Tabellen
-        Dim oTable As New Tables.clsTable(Tables.clsTables.eTables.DeletedArten)
+        Dim oTable As New Tables.clsTable(Tables.clsTables.eTables.tblDeletedArten)
         ' Each structure step that fails closes the connection, deletes the partly written
         ' file and returns False, so no incomplete export is left behind.
         If CreateTable(oTable, oConnection, Nothing, 0, "") = False Then
@@ -118,7 +118,7 @@ Partial Public Class clsReferenzEditor
             Return False
         End If
 
-        oTable = New Tables.clsTable(Tables.clsTables.eTables.ArtenGruppen)
+        oTable = New Tables.clsTable(Tables.clsTables.eTables.tblArtengruppen)
         If CreateTable(oTable, oConnection, Nothing, 0, "") = False Then
             oProgress?.CloseProgress()
             oProgress?.Dispose()
@@ -138,7 +138,7 @@ Partial Public Class clsReferenzEditor
         Application.NetObjects.Access.Execute(oConnection, "ALTER TABLE tblArten ADD COLUMN Synonyme MEMO", 0, Nothing, True)
         Application.NetObjects.Access.Execute(oConnection, "ALTER TABLE tblArten ADD COLUMN Bemerkung MEMO", 0, Nothing, True)
 
-        oTable = New Tables.clsTable(Tables.clsTables.eTables.ArtenIDMapping)
+        oTable = New Tables.clsTable(Tables.clsTables.eTables.tblArtenIDMapping)
         If CreateTable(oTable, oConnection, Nothing, 0, "") = False Then
             oProgress?.CloseProgress()
             oProgress?.Dispose()
@@ -153,6 +153,7 @@ Partial Public Class clsReferenzEditor
             Return False
         End If
 
+#If False Then ' ArtAutoProperties: no such table in this schema (008 clsTables.eTables)
         oTable = New Tables.clsTable(Tables.clsTables.eTables.ArtAutoProperties)
         If CreateTable(oTable, oConnection, Nothing, 0, "") = False Then
             oProgress?.CloseProgress()
@@ -167,6 +168,7 @@ Partial Public Class clsReferenzEditor
 
             Return False
         End If
+#End If
 
         ' Cancelling is offered only after the structure exists, while data is transferred.
         oProgress.AllowCancel = True
@@ -280,8 +282,8 @@ Partial Public Class clsReferenzEditor
 
         ' The loop runs one past ohne_Angabe, so the value after it is included while
         ' ohne_Angabe itself is skipped.
-        For i As Integer = eBundeslaender.Baden_Wuerttemberg To eBundeslaender.ohne_Angabe + 1
-            If i = eBundeslaender.ohne_Angabe Then
+        For i As Integer = eBundeslaender.Baden_Wuerttemberg To eBundeslaender.Deutschland + 1
+            If i = eBundeslaender.Deutschland Then
                 Continue For
             End If
 
@@ -335,7 +337,7 @@ Partial Public Class clsReferenzEditor
     ''' is missing. Each table's DataSet is loaded once and kept in _DataSets_Art, so later
     ''' calls read the cached rows instead of the database.
     ''' </summary>
-    Public Function Arten_GetValue(Table As eArtenTables, FieldName As String, Optional ID_Bundesland As eBundeslaender = eBundeslaender.ohne_Angabe) As String
+    Public Function Arten_GetValue(Table As eArtenTables, FieldName As String, Optional ID_Bundesland As eBundeslaender = eBundeslaender.Deutschland) As String
         If _ID_Art = 0 Then
             Return ""
         End If
@@ -345,7 +347,7 @@ Partial Public Class clsReferenzEditor
             ' The memo table is chosen by ID_Bundesland, not by which of the two memo values
             ' was passed: without a state it is always ArtenMemoData.
             Case eArtenTables.ArtenMemoData, eArtenTables.ArtenMemoDataBundesland
-                If ID_Bundesland = eBundeslaender.ohne_Angabe Then
+                If ID_Bundesland = eBundeslaender.Deutschland Then
                     Table = eArtenTables.ArtenMemoData
                 Else
                     Table = eArtenTables.ArtenMemoDataBundesland

@@ -847,7 +847,7 @@ Public Class clsSPAList
     ''' by testing Durchgang &gt; 0.
     ''' </summary>
     Private Function GetDataErfassung(GUID_Ort As String, ID_Art As Integer, Durchgang As Integer) As clsSPAData
-        For Each data In _Data
+        For Each data As clsSPAData In _Data
             If ID_Art <> data.ID_Art Then Continue For
             If data.Durchgang <> Durchgang Then Continue For
             If Not GUID_Equal(data.GUID_Ort, GUID_Ort) Then Continue For
@@ -898,7 +898,7 @@ Public Class clsSPAList
     Private Function GetArten() As List(Of Integer)
         Dim List As New List(Of Integer)
 
-        For Each data In _Data
+        For Each data As clsSPAData In _Data
             If List.Contains(data.ID_Art) Then Continue For
             List.Add(data.ID_Art)
         Next
@@ -909,7 +909,7 @@ Public Class clsSPAList
     Private Function GetOrte(ID_Art) As List(Of String)
         Dim List As New List(Of String)
 
-        For Each data In _Data
+        For Each data As clsSPAData In _Data
             If data.ID_Art <> ID_Art Then Continue For
             ' This is an exact string match, relying on GUID_Ort being stored in
             ' FormatGUID_Std form by DoWork. The other site lookups use GUID_Equal instead.
@@ -926,7 +926,7 @@ Public Class clsSPAList
     ''' exists.
     ''' </summary>
     Private Function GetOrtsbezeichnung(GUID_Ort As String) As String
-        For Each data In _Data
+        For Each data As clsSPAData In _Data
             If GUID_Equal(data.GUID_Ort, GUID_Ort) = False Then Continue For
 
             Return data.Ortsbezeichnung

@@ -97,11 +97,11 @@ Public Class clsShapeField
         ' Boolean is stored as an integer field. Byte, SByte, Char, DateTime, Guid and TimeSpan
         ' fall through to a text field.
         Case eFieldDataType.tBoolean, eFieldDataType.tInt16, eFieldDataType.tInt32, eFieldDataType.tInt64, eFieldDataType.tUInt16, eFieldDataType.tUInt32, eFieldDataType.tUInt64
-          Return NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.tInt
+          Return NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.IntegerField
         Case eFieldDataType.tDecimal, eFieldDataType.tDouble, eFieldDataType.tSingle
-          Return NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.tDouble
+          Return NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.DoubleField
         Case Else
-          Return NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.tString
+          Return NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.StringField
       End Select
     End Get
   End Property

@@ -65,7 +65,7 @@ Public Class clsSpatialData
             End If
 
             If System.IO.File.Exists(value) = True Then
-                _oShapeFile = clsFunctions.OpenShapeFile(value)
+                _oShapeFile = NORNERIO.Standard.GIS.clsFunctions.OpenShapeFile(value)
 
                 If _oShapeFile Is Nothing = False Then
                     ' The name is stored only after the file opens successfully.

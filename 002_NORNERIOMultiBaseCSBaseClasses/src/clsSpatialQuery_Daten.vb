@@ -23,7 +23,7 @@ Public Class clsSpatialQuery_Daten
 
     Private _Geometrys As New List(Of Geometry)
     Private _WhereClause As String = ""
-    Private _Func As New clsFunctions
+    Private _Func As New NORNERIO.Standard.GIS.clsFunctions
     Private _Progress As frmProgress
 
     Public ReadOnly Property Geometrys As List(Of Geometry)
@@ -92,7 +92,7 @@ Public Class clsSpatialQuery_Daten
             Return False
         End If
 
-        Dim Shape As Shapefile = clsFunctions.OpenShapeFile(ShapeFilePath)
+        Dim Shape As Shapefile = NORNERIO.Standard.GIS.clsFunctions.OpenShapeFile(ShapeFilePath)
 
         If Shape Is Nothing Then
             Return False
@@ -104,7 +104,7 @@ Public Class clsSpatialQuery_Daten
         ' field missing from the attribute table returns False before anything is added.
         If ShapeField.Trim <> "" Then
             If Shape.DataTable.Columns.Contains(ShapeField) Then
-                Features = clsFunctions.GetQueryFeatureSet(Features, ShapeField & "='" & ShapeValue & "'")
+                Features = NORNERIO.Standard.GIS.clsFunctions.GetQueryFeatureSet(Features, ShapeField & "='" & ShapeValue & "'")
             Else
                 Return False
             End If

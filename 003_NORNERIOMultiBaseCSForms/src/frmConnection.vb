@@ -385,7 +385,9 @@ Public Class frmConnection
 		End If
 
 		'Server-Datenbanken:
-		For Each oService In ServiceProcess.ServiceController.GetServices
+		Dim Services As ServiceProcess.ServiceController() = {}
+		Try : Services = ServiceProcess.ServiceController.GetServices : Catch ex As NotImplementedException : End Try ' Mono on Linux lists no Windows services.
+		For Each oService In Services
 			' The first service whose trimmed display name matches, ignoring case, is used.
 			If String.Equals(oService.DisplayName.Trim, "SQL Server (MultiBaseCS)", StringComparison.OrdinalIgnoreCase) Then
 				sServiceName = oService.ServiceName
@@ -427,6 +429,7 @@ Public Class frmConnection
 		' The trailing backslash is removed because "\MultiBaseCS_Standard.mdf" is appended below.
 		' Without this, "C:\Data\" would become "C:\Data\\MultiBaseCS_Standard.mdf".
 		If sDbDatafilesPath.EndsWith("\") Then sDbDatafilesPath = sDbDatafilesPath.Substring(0, sDbDatafilesPath.Length - 1)
+		sDbDatafilesPath = sDbDatafilesPath.Replace("\"c, IO.Path.DirectorySeparatorChar) ' Mono maps backslashes (MONO_IOMAP) in Directory.Exists but not in DirectoryInfo.GetFiles.
 
 		If IO.Directory.Exists(sDbDatafilesPath) Then
 

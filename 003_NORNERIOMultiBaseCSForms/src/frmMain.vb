@@ -47,7 +47,9 @@ Partial Public Class frmMain
         _AppMenu.DropDownItems.Add(New ToolStripSeparator)
         AddMenu(eMenuConstants.cMenu_AppMenu_CreateDataBase, "Datenbank erstellen (SQL-Server)")
         AddMenu(eMenuConstants.cMenu_AppMenu_CreateDataBase_LocalDB, "Datenbank erstellen (LocalDB)")
+        AddMenu(eMenuConstants.cMenu_AppMenu_InitDataBase, "Datenbank initialisieren")
         _AppMenu.DropDownItems.Add(New ToolStripSeparator)
+        AddMenu(eMenuConstants.cMenu_AppMenu_Optionen, "Optionen")
         AddMenu(eMenuConstants.cMenu_Extras_EditIniFile, "INI-Datei bearbeiten")
         _AppMenu.DropDownItems.Add(New ToolStripSeparator)
         AddMenu(eMenuConstants.cMenu_AppMenu_Hilfe, "Hilfe")
@@ -102,6 +104,18 @@ Partial Public Class frmMain
                     If frm.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
                 End Using
                 If clsStart.ConnectDataBase(_App, Me) Then RefreshStatusBar()
+
+            Case eMenuConstants.cMenu_AppMenu_InitDataBase
+                Using frm As New Assistents.DevEx.frmAssiInitDataBase(_App)
+                    frm.ShowDialog(Me)
+                End Using
+                RefreshStatusBar()
+
+            Case eMenuConstants.cMenu_AppMenu_Optionen
+                Using frm As New BaseClasses.frmOptions
+                    frm.Application = _App
+                    frm.ShowDialog(Me)
+                End Using
 
             Case eMenuConstants.cMenu_Extras_EditIniFile
                 Using frm As New DevEx.frmEditIniFile(_App)

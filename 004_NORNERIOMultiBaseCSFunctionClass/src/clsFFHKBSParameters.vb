@@ -56,8 +56,8 @@ Public Class clsFFHKBSParameters
 
         'Wenn die Bewertung auf das Ende der Reportperiode bezogen sein soll, dann Jahr auf das Ende der Reportperiode des angegebenen Jahres umrechnen
         If _IsForReportPeriod = True Then
-            Dim tmpFunctions As New clsFunctions
-            _Jahr = tmpFunctions.GetFFHPeriodEndYear(Jahr)
+            Dim tmpFunctions As New BaseClasses.clsFunctions
+            _Jahr = tmpFunctions.GetFFHDataPeriodEndJahrByPeriod(tmpFunctions.GetFFHDataPeriodNumber(Jahr))
         Else
             _Jahr = Jahr
         End If
@@ -139,7 +139,7 @@ Public Class clsFFHKBSParameters
             If _Jahr = 0 Then Return 0
 
             'SQL erstellen
-            If _App.System.Bundesland = eBundesland.Bund Then
+            If _App.System.Bundesland = NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Deutschland Then
                 t_where_Bundesland = "Flag_20016 IN (1,-1)"
             Else
                 t_where_Bundesland = "(Flag_20016 IN (1,-1) OR Flag_" & _App.System.Bundesland & " IN (1,-1))"
@@ -254,7 +254,7 @@ Public Class clsFFHKBSParameters
         Index += 1 'Index = 0..Anzahl-1    RückgabeDS = 1..Anzahl 
 
         'SQL erstellen
-        If _App.System.Bundesland = eBundesland.Bund Then
+        If _App.System.Bundesland = NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Deutschland Then
             tmp_where_Bundesland = "Flag_20016 IN (1,-1)"
         Else
             tmp_where_Bundesland = "(Flag_20016 IN (1,-1) OR Flag_" & _App.System.Bundesland & " IN (1,-1))"

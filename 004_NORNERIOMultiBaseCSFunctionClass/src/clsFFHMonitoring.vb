@@ -96,7 +96,7 @@ Public Class clsFFHMonitoring
     Public Structure Bewertung
         Dim GUID_Bewertung As String
         Dim GUID_User As String
-        Dim a As Integer
+        Dim Bewertung As Integer
         Dim Wert As String
     End Structure
 

@@ -101,10 +101,10 @@ Public Class clsFFHMonitoringOrt
     ReadOnly Property KBSParametersPeriod() As clsFFHKBSParameters
         Get
             Dim PeriodEndYear As Integer
-            Dim FFHFunctions As New clsFunctions
+            Dim FFHFunctions As New BaseClasses.clsFunctions
             ' The period end year is worked out again on every access, so the cache check
             ' below compares against the period that currently contains _Year.
-            PeriodEndYear = FFHFunctions.GetFFHPeriodEndYear(_Year)
+            PeriodEndYear = FFHFunctions.GetFFHDataPeriodEndJahrByPeriod(FFHFunctions.GetFFHDataPeriodNumber(_Year))
 
             If _KBSParameterPeriod Is Nothing Then
                 _KBSParameterPeriod = New clsFFHKBSParameters(_App, _GUIDOrt, _ID_Art, PeriodEndYear, True)
@@ -311,7 +311,7 @@ Public Class clsFFHMonitoringOrt
         Get
             Dim Index As Integer
             Dim sSQL As String
-            Dim oFFHFunctions As New clsFunctions
+            Dim oFFHFunctions As New BaseClasses.clsFunctions
             Dim oData As DataSet
             ' These defaults are returned when no row matches, when more than one matches, or
             ' when the query fails.
@@ -334,7 +334,7 @@ Public Class clsFFHMonitoringOrt
                                         "WHERE GUID_Ort=" & FormatGUID(_GUIDOrt, _App.Database.OLEDBConnection, ",", True) &
                                            " AND ID_Art=" & _ID_Art &
                                            " AND ID_KBS=" & Index &
-                                           " AND Jahr=" & oFFHFunctions.GetFFHPeriodEndYear(_Year) &
+                                           " AND Jahr=" & oFFHFunctions.GetFFHDataPeriodEndJahrByPeriod(oFFHFunctions.GetFFHDataPeriodNumber(_Year)) &
                                            " AND Flag_Zeitraum IN (1,-1)"
 
                 Else
@@ -376,8 +376,8 @@ Public Class clsFFHMonitoringOrt
                 Dim Jahr As Integer
                 Select Case Type
                     Case clsFFHKBSParameters.eFFHKBSSpezialParameter.TotalRatingPeriod
-                        Dim FFHFunctions As New clsFunctions
-                        Jahr = FFHFunctions.GetFFHPeriodEndYear(_Year)
+                        Dim FFHFunctions As New BaseClasses.clsFunctions
+                        Jahr = FFHFunctions.GetFFHDataPeriodEndJahrByPeriod(FFHFunctions.GetFFHDataPeriodNumber(_Year))
                     Case Else
                         Jahr = _Year
                 End Select
@@ -409,8 +409,8 @@ Public Class clsFFHMonitoringOrt
                 Dim Jahr As Integer
                 Select Case Type
                     Case clsFFHKBSParameters.eFFHKBSSpezialParameter.TotalRatingPeriod
-                        Dim FFHFunctions As New clsFunctions
-                        Jahr = FFHFunctions.GetFFHPeriodEndYear(_Year)
+                        Dim FFHFunctions As New BaseClasses.clsFunctions
+                        Jahr = FFHFunctions.GetFFHDataPeriodEndJahrByPeriod(FFHFunctions.GetFFHDataPeriodNumber(_Year))
                     Case Else
                         Jahr = _Year
                 End Select

@@ -126,7 +126,7 @@ Public Class clsFFHMonitoringOrte
             If _ID_Art = 0 Then Return False
 
             If _GUID_Ort_Parent.Trim <> "" Then
-                Dim G As New clsFunctions
+                Dim G As New BaseClasses.clsFunctions
                 ' The result is split on commas and trimmed; " a, ,b" gives the two entries a
                 ' and b, and duplicates are kept.
                 Dim UGStr As String = G.GetChildOrte(_GUID_Ort_Parent, _App, "GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieOrtstypen WHERE ID_Ortstyp IN (13))", False)

@@ -521,8 +521,8 @@ Partial Public Class MBCSService
             ' does not exist.
             If (System.IO.Directory.Exists(System.Environment.ExpandEnvironmentVariables("%PUBLIC%").ToString & "\melrevik GmbH\MBCS_Service\Protokolle")) Then
                 ServicePath = System.Environment.ExpandEnvironmentVariables("%PUBLIC%").ToString & "\melrevik GmbH\MBCS_Service\Protokolle"
-            ElseIf (System.IO.Directory.Exists(Environment.SpecialFolder.CommonApplicationData & "\melrevik GmbH\MBCS_Service\Protokolle")) Then
-                ServicePath = Environment.SpecialFolder.CommonApplicationData & "\melrevik GmbH\MBCS_Service\Protokolle"
+            ElseIf (System.IO.Directory.Exists(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\melrevik GmbH\MBCS_Service\Protokolle")) Then
+                ServicePath = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\melrevik GmbH\MBCS_Service\Protokolle"
             End If
 
             If Not System.IO.Directory.Exists(ServicePath) Then
@@ -571,8 +571,8 @@ Partial Public Class MBCSService
             ' If neither config folder exists, XMLFile stays empty and is passed on as such.
             If (System.IO.Directory.Exists(System.Environment.ExpandEnvironmentVariables("%PUBLIC%").ToString & "\melrevik GmbH\MBCS_Service\Config")) Then
                 XMLFile = System.Environment.ExpandEnvironmentVariables("%PUBLIC%").ToString & "\melrevik GmbH\MBCS_Service\Config\Config.xml"
-            ElseIf (System.IO.Directory.Exists(Environment.SpecialFolder.CommonApplicationData & "\melrevik GmbH\MBCS_Service\Config")) Then
-                XMLFile = Environment.SpecialFolder.CommonApplicationData & "\melrevik GmbH\MBCS_Service\Config\Config.xml"
+            ElseIf (System.IO.Directory.Exists(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\melrevik GmbH\MBCS_Service\Config")) Then
+                XMLFile = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\melrevik GmbH\MBCS_Service\Config\Config.xml"
             End If
 
             AddLog("ReadDataFromXML: MBCS-Service Konfiguration auslesen, XML-File: " & XMLFile)

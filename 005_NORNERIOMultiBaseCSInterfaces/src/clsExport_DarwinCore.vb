@@ -818,7 +818,7 @@ Public Class clsExport_DarwinCore
                For Each sQuery In _Observations.Querys
 
                    oBeobachtungen.WhereClause = "tblDaten.GUID_Daten IN (" & sQuery & ")"
-                   oBeobachtungen.DatasetTyp = clsBeobachtungen.eDatasetTyp.Vegetation
+                   oBeobachtungen.DatasetTyp = clsBeobachtungen.eDatasetTyp.tblDatenWithJoinsAndOrtsdaten
                    oDataset = oBeobachtungen.Dataset
 
                    If oDataset Is Nothing Then

@@ -248,7 +248,7 @@ Friend Class clsExport_FlorWin
 			For Each sQuery As String In _Observations.Querys
 
 				oBeobachtungen.WhereClause = "tblDaten.GUID_Daten IN (" & sQuery & ")"
-				oBeobachtungen.DatasetTyp = clsBeobachtungen.eDatasetTyp.LongText
+				oBeobachtungen.DatasetTyp = clsBeobachtungen.eDatasetTyp.tblDatenWithJoinsAndOrtsdaten
 				oDaten = oBeobachtungen.Dataset
 
 				If oDaten Is Nothing Then Continue For
@@ -336,7 +336,7 @@ Friend Class clsExport_FlorWin
 				Dim xID_Verwendung As Integer = CInt(clsGlobalFunctions.NZ(oRow("ID_Verwendung"), 0))
 				' A record without its own value takes the species default for XX. If that is also
 				' 0, the value 1 is used. AddData repeats this rule and must stay in step with it.
-				If xID_Verwendung = 0 Then xID_Verwendung = Me.Application.NetObjects.ArtData.ArtDataVerwendung(xID_Art).Get_ID_Verwendung(clsInitialisierungen.eBundeslandkuerzel.XX)
+				If xID_Verwendung = 0 Then xID_Verwendung = Me.Application.NetObjects.ArtData.ArtDataVerwendung(xID_Art).Get_ID_Verwendung(NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Other_Region)
 				If xID_Verwendung = 0 Then xID_Verwendung = 1
 				' 3 is never exported; 4 is exported only when IsExportBehoerdenintern is set.
 				Select Case xID_Verwendung
@@ -401,7 +401,7 @@ Friend Class clsExport_FlorWin
 
 			Dim xID_Art As Integer = CInt(clsGlobalFunctions.NZ(oRow("ID_Art"), 0))
 			Dim xID_Verwendung As Integer = CInt(clsGlobalFunctions.NZ(oRow("ID_Verwendung"), 0))
-			If xID_Verwendung = 0 Then xID_Verwendung = Me.Application.NetObjects.ArtData.ArtDataVerwendung(xID_Art).Get_ID_Verwendung(clsInitialisierungen.eBundeslandkuerzel.XX)
+			If xID_Verwendung = 0 Then xID_Verwendung = Me.Application.NetObjects.ArtData.ArtDataVerwendung(xID_Art).Get_ID_Verwendung(NORNERIO.Standard.BaseClasses.Enums.eBundeslaender.Other_Region)
 			If xID_Verwendung = 0 Then xID_Verwendung = 1
 
 			With _XMLobj

@@ -472,7 +472,7 @@ Friend Class clsExport_Insectis
 					
 				End If
 				
-				oBeobachtungen.DatasetTyp = clsBeobachtungen.eDatasetTyp.AsnsaehenGruppierung
+				oBeobachtungen.DatasetTyp = clsBeobachtungen.eDatasetTyp.tblDatenWithJoinsAndOrtsdaten
 				
 				DoWork_Datasets(oBeobachtungen.Dataset)
 				Fields = ""
@@ -679,7 +679,7 @@ Friend Class clsExport_Insectis
 						
 					Case "beobachtung_bemerkungen".Trim.ToLower : ValueS = StrBemerkung.ToString
 						
-					Case "basis_artgruppe".Trim.ToLower : ValueS = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Artengruppen, ID_Gruppe, NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eSprache.Wissenschaft)
+					Case "basis_artgruppe".Trim.ToLower : ValueS = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Artengruppen, ID_Gruppe, NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eSprache.Original)
 						
 					Case "basis_datum1".Trim.ToLower : ValueS = Beobachtungsdatum
 						

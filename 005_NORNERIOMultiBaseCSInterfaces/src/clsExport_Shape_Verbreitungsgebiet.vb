@@ -193,7 +193,7 @@ Friend Class clsExport_Shape_Verbreitungsgebiet
             End If
 
             If System.IO.File.Exists(ShapeTemp) Then
-                MoveShapeFile(ShapeTemp, sFileName)
+                NORNERIO.Standard.GIS.clsFunctions.MoveShapeFile(ShapeTemp, sFileName)
             End If
         Else
             oFeatureSet.SaveAs(sFileName, True)
@@ -213,7 +213,7 @@ Friend Class clsExport_Shape_Verbreitungsgebiet
 
         ' With DeleteFile set, the shapefile is removed again after saving.
         If DeleteFile Then
-            If System.IO.File.Exists(sFileName) Then DeleteShapeFile(sFileName)
+            If System.IO.File.Exists(sFileName) Then NORNERIO.Standard.GIS.clsFunctions.DeleteShapeFile(sFileName)
         End If
     End Sub
     Private Function StopExport(Optional DeleteFile As Boolean = False) As Boolean
@@ -236,12 +236,12 @@ Friend Class clsExport_Shape_Verbreitungsgebiet
     
     Private Sub AddShapeFileFields()
 
-        Dim functions As New clsFunctions
+        Dim functions As New NORNERIO.Standard.GIS.clsFunctions
 
         Try
 
             ' Primärschlüssel zur Tabelle hinzufügen
-            _FeatureSet_Polygons.DataTable.Columns.Add(functions.GetShapeField("ID", clsFunctions.eShapeFieldType.eft_Long, 0, 0))
+            _FeatureSet_Polygons.DataTable.Columns.Add(functions.GetShapeField("ID", NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.IntegerField, 0, 0))
 
         Catch ex As Exception
 
@@ -258,7 +258,7 @@ Friend Class clsExport_Shape_Verbreitungsgebiet
             Dim newFeature As DotSpatial.Data.IFeature
             Dim oActPointFeature As NetTopologySuite.Geometries.Geometry
             Dim oActPolygonFeature As NetTopologySuite.Geometries.Geometry = Nothing
-            Dim NTSFunc As New clsFunctions
+            Dim NTSFunc As New NORNERIO.Standard.GIS.clsFunctions
 
             _WorkState = clsEnums.eExportState.InProgress
 

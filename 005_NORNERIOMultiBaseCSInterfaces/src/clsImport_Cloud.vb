@@ -883,7 +883,7 @@ Public Class clsImport_Cloud
 		For Each oRow As DataRow In oDatasetData.Tables(0).Rows
 			Select Case nTable
 
-				Case clsCloudTables.eCloudDependentTables.tblLaenderRegionen
+				Case clsCloudTables.eCloudDependentTables.tblGeometrieRegionMapping
 					AddGUID(_GUID_Regionen, NZ(oRow.Item("GUID_Region"), "").ToString)
 
 				Case Else

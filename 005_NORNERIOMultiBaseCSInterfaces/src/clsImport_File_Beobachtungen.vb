@@ -257,7 +257,7 @@ Public Class clsImport_File_Beobachtungen
 
 
 			'Globale Dictionarys bereinigen
-			Application.NetObjects.MemoryData.ClearData(clsMemoryData.eMemoryDataType.Person)					'Explorer 
+			Application.NetObjects.MemoryData.ClearData(clsMemoryData.eMemoryDataType.Beobachter)					'Explorer 
 			Application.NetObjects.MemoryData.ClearData(clsMemoryData.eMemoryDataType.Herkunft)					'Explorer 
 			Application.NetObjects.MemoryData.ClearData(clsMemoryData.eMemoryDataType.Sammlung)					'Importmodul
 			Application.NetObjects.MemoryData.ClearData(clsMemoryData.eMemoryDataType.Atlas)					    'Importmodul
@@ -280,14 +280,14 @@ Public Class clsImport_File_Beobachtungen
 			'Verknuepfung erzeugen --> Mapping vom Ziel zur Quelle
 			For Each oItem As KeyValuePair(Of String, clsImportTargetField) In Properties.FieldMapping
 				Select Case oItem.Value.FieldType
-					Case BaseClasses.clsEnums.eImportTargetFieldType.Benutzervariable
+					Case BaseClasses.clsEnums.eImportTargetFieldType.Zusatz_UserField
 						'Zielfeldname steht schon richtig dar, der muss nur noch vom Mapping eingetragen werden
 						_DetailFields_User.Add(oItem.Value.CaptionImportFile)
 
 					' The real column name is matched to the mapping key without regard to
 					' case. If several match, the last one wins. Detail fields without a
 					' matching column are skipped.
-					Case BaseClasses.clsEnums.eImportTargetFieldType.Attribut, BaseClasses.clsEnums.eImportTargetFieldType.Detail
+					Case BaseClasses.clsEnums.eImportTargetFieldType.Zusatz_StandardField, BaseClasses.clsEnums.eImportTargetFieldType.Zusatz_StandardField_With_Reference_ID
 						oDetailField = New clsDetailField(Application, oItem.Value.ID_UF)
 						'So bekommen wir heraus wie das Feld in der Import-Datatable genannt ist
 						Dim sDataField As String = ""
@@ -749,7 +749,7 @@ Public Class clsImport_File_Beobachtungen
 			If IsNumber(sValue) Then
 				' ID_UF selects the list inside tblUserFieldRefList and is part of the cache
 				' key. Lists in that table therefore do not share results.
-				If IsValidRefListValue(ID_Art, ID_Kategorie, ID_Gruppe, Tables.clsTables.eTables.tblUserFieldRefList, 67, CInt(sValue), sErrorMsg) Then
+				If IsValidRefListValue(ID_Art, ID_Kategorie, ID_Gruppe, Tables.clsTables.eTables.tblUserRefList, 67, CInt(sValue), sErrorMsg) Then
 					.ID_Nachweissicherheit = CInt(sValue)
 				Else
 					If ID_Kategorie > 0 Then
@@ -761,7 +761,7 @@ Public Class clsImport_File_Beobachtungen
 			'Nachweissicherheit - Erstbewertung
 			sValue = GetMappingValue("ID_Nachweissicherheit_Erst", GetValueFromMappingFields(oRow, GetMappingFields("ID_Nachweissicherheit_Erst"), False))
 			If IsNumber(sValue) Then
-				If IsValidRefListValue(ID_Art, ID_Kategorie, ID_Gruppe, Tables.clsTables.eTables.tblUserFieldRefList, 67, CInt(sValue), sErrorMsg) Then
+				If IsValidRefListValue(ID_Art, ID_Kategorie, ID_Gruppe, Tables.clsTables.eTables.tblUserRefList, 67, CInt(sValue), sErrorMsg) Then
 					.ID_Nachweissicherheit_Erst = CInt(sValue)
 				Else
 					' Unlike the other checks, this one logs the message even when
@@ -773,7 +773,7 @@ Public Class clsImport_File_Beobachtungen
 			'Genauigkeit (Datum)
 			sValue = GetMappingValue("ID_GenauigkeitDatum", GetValueFromMappingFields(oRow, GetMappingFields("ID_GenauigkeitDatum"), False))
 			If IsNumber(sValue) Then
-				If IsValidRefListValue(ID_Art, ID_Kategorie, ID_Gruppe, Tables.clsTables.eTables.tblUserFieldRefList, 65, CInt(sValue), sErrorMsg) Then
+				If IsValidRefListValue(ID_Art, ID_Kategorie, ID_Gruppe, Tables.clsTables.eTables.tblUserRefList, 65, CInt(sValue), sErrorMsg) Then
 					.ID_GenauigkeitDatum = CInt(sValue)
 				Else
 					If ID_Kategorie > 0 Then
@@ -865,7 +865,7 @@ Public Class clsImport_File_Beobachtungen
 			'Genauigkeit (Anzahl)
 			sValue = GetMappingValue("ID_GenauigkeitAnzahl", GetValueFromMappingFields(oRow, GetMappingFields("ID_GenauigkeitAnzahl"), False))
 			If IsNumber(sValue) Then
-				If IsValidRefListValue(ID_Art, ID_Kategorie, ID_Gruppe, Tables.clsTables.eTables.tblUserFieldRefList, 64, CInt(sValue), sErrorMsg) Then
+				If IsValidRefListValue(ID_Art, ID_Kategorie, ID_Gruppe, Tables.clsTables.eTables.tblUserRefList, 64, CInt(sValue), sErrorMsg) Then
 					.ID_GenauigkeitAnzahl = CInt(sValue)
 				Else
 					If ID_Kategorie > 0 Then
@@ -1425,7 +1425,7 @@ Public Class clsImport_File_Beobachtungen
 			Dim sReplace As String
 
 			If clsGlobalFunctions.IsGUID(sTemp) Then
-				sReplace = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Atlas, sTemp.Trim, BaseClasses.clsEnums.eSprache.Standard)
+				sReplace = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Atlas, sTemp.Trim, BaseClasses.clsEnums.eSprache.German)
 				' An unknown GUID returns an empty result and is not cached, so each row
 				' carrying it is looked up again.
 				If sReplace.Trim = "" Then Return ""
@@ -1490,7 +1490,7 @@ Public Class clsImport_File_Beobachtungen
 		Dim sReplace As String
 
 		If clsGlobalFunctions.IsGUID(sTemp) Then
-			sReplace = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Sammlung, sTemp.Trim, BaseClasses.clsEnums.eSprache.Standard)
+			sReplace = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Sammlung, sTemp.Trim, BaseClasses.clsEnums.eSprache.German)
 			If sReplace.Trim = "" Then Return ""
 
 			' A known GUID of a deleted Sammlung is replaced by its GUID_Replace, one step
@@ -1549,7 +1549,7 @@ Public Class clsImport_File_Beobachtungen
 		Dim sReplace As String
 
 		If IsGUID(sTemp) Then
-			sReplace = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Herkunft, sTemp.Trim, BaseClasses.clsEnums.eSprache.Standard)
+			sReplace = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Herkunft, sTemp.Trim, BaseClasses.clsEnums.eSprache.German)
 			If sReplace.Trim = "" Then Return ""
 
 			' A known GUID of a deleted Herkunft is replaced by its GUID_Replace, one step
@@ -1611,7 +1611,7 @@ Public Class clsImport_File_Beobachtungen
 
 
 		If clsGlobalFunctions.IsGUID(sTemp) Then
-			sReplace = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Person, sTemp.Trim, BaseClasses.clsEnums.eSprache.Standard)
+			sReplace = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Beobachter, sTemp.Trim, BaseClasses.clsEnums.eSprache.German)
 			If sReplace.Trim = "" Then Return ""
 
 			sGUID = CStr(NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Replace", "tblBeobachter", "Flag_Deleted=1 AND GUID_Beobachter=" & clsGlobalFunctions.FormatGUID(sTemp.Trim, Application.Database.OLEDBConnection, ",", True), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), ""))
@@ -1626,7 +1626,7 @@ Public Class clsImport_File_Beobachtungen
 			End If
 
 		Else
-			sReplace = Application.NetObjects.MemoryData.GetGUID(clsMemoryData.eMemoryDataType.Person, sTemp.Trim)
+			sReplace = Application.NetObjects.MemoryData.GetGUID(clsMemoryData.eMemoryDataType.Beobachter, sTemp.Trim)
 			If clsGlobalFunctions.IsGUID(sReplace) Then
 				sGUID = CStr(NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Replace", "tblBeobachter", "Flag_Deleted=1 AND GUID_Beobachter=" & clsGlobalFunctions.FormatGUID(sReplace.Trim, Application.Database.OLEDBConnection, ",", True), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), ""))
 				If Not clsGlobalFunctions.GUID_Empty(sGUID) Then
@@ -1649,7 +1649,7 @@ Public Class clsImport_File_Beobachtungen
 
 				' The name is tried a second time after optimisation, so spelling variants can
 				' match an existing person before a new one is created.
-				sReplace = Application.NetObjects.MemoryData.GetGUID(clsMemoryData.eMemoryDataType.Person, sOptimized.Trim)
+				sReplace = Application.NetObjects.MemoryData.GetGUID(clsMemoryData.eMemoryDataType.Beobachter, sOptimized.Trim)
 				If clsGlobalFunctions.IsGUID(sReplace) Then
 					sGUID = CStr(NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "GUID_Replace", "tblBeobachter", "Flag_Deleted=1 AND GUID_Beobachter=" & clsGlobalFunctions.FormatGUID(sReplace.Trim, Application.Database.OLEDBConnection, ",", True), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), ""))
 					If Not clsGlobalFunctions.GUID_Empty(sGUID) Then
@@ -1672,7 +1672,7 @@ Public Class clsImport_File_Beobachtungen
 					' The in-memory person list is cleared so that later rows find the new
 					' person by name.
 					If oBeobachter.Store(False, False) Then
-						Application.NetObjects.MemoryData.ClearData(clsMemoryData.eMemoryDataType.Person)
+						Application.NetObjects.MemoryData.ClearData(clsMemoryData.eMemoryDataType.Beobachter)
 					End If
 
 					_Mapping_Beobachter_Founded.Add(sTemp.Trim.ToUpper, clsGlobalFunctions.FormatGUID_Std(oBeobachter.GUID_Beobachter))
@@ -1809,7 +1809,7 @@ Public Class clsImport_File_Beobachtungen
 			'Wurde keine ID_Art gefunden oder ist kein Eintrag vorhanden
 			If ID_Art = 0 Then
 				'einfach im ArtLookup suchen
-				ID_Art = ArtLookup.FindID_Art(sTemp, BaseClasses.clsEnums.eKategorie.None, False)
+				ID_Art = ArtLookup.FindID_Art(sTemp, BaseClasses.clsEnums.eKategorie.Alle, False)
 
 				If ID_Art > 0 Then
 					ID_Art = Application.NetObjects.Functions.GetValidID_Art(Application, ID_Art)

@@ -99,11 +99,11 @@ Partial Class frmXMLSplitter
         Me.txtIndexStart.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtIndexStart.BackColor = System.Drawing.Color.White
         Me.txtIndexStart.BackGroundColor = System.Drawing.Color.White
-        Me.txtIndexStart.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Kein
+        Me.txtIndexStart.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtIndexStart.ButtonTabStop = False
         Me.txtIndexStart.ButtonToolTip = ""
         Me.txtIndexStart.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtIndexStart.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Gleich
+        Me.txtIndexStart.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtIndexStart.ContextMenuInt = Nothing
         Me.txtIndexStart.DisplayMember = ""
         Me.txtIndexStart.DisplayText = ""
@@ -140,7 +140,7 @@ Partial Class frmXMLSplitter
         Me.txtIndexStart.TextBackColor = System.Drawing.SystemColors.ControlLightLight
         Me.txtIndexStart.TextColor = System.Drawing.Color.Black
         Me.txtIndexStart.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtIndexStart.Type = NORNERIO.Standard.Controls.Eingabe.eType.Int
+        Me.txtIndexStart.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtIndexStart.Value = ""
         Me.txtIndexStart.ValueMember = ""
         '
@@ -152,11 +152,11 @@ Partial Class frmXMLSplitter
         Me.txtIndexEnd.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtIndexEnd.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtIndexEnd.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtIndexEnd.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Kein
+        Me.txtIndexEnd.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtIndexEnd.ButtonTabStop = False
         Me.txtIndexEnd.ButtonToolTip = ""
         Me.txtIndexEnd.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtIndexEnd.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Gleich
+        Me.txtIndexEnd.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtIndexEnd.ContextMenuInt = Nothing
         Me.txtIndexEnd.DisplayMember = ""
         Me.txtIndexEnd.DisplayText = ""
@@ -193,7 +193,7 @@ Partial Class frmXMLSplitter
         Me.txtIndexEnd.TextBackColor = System.Drawing.SystemColors.ControlLightLight
         Me.txtIndexEnd.TextColor = System.Drawing.Color.Black
         Me.txtIndexEnd.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtIndexEnd.Type = NORNERIO.Standard.Controls.Eingabe.eType.Int
+        Me.txtIndexEnd.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtIndexEnd.Value = ""
         Me.txtIndexEnd.ValueMember = ""
         '

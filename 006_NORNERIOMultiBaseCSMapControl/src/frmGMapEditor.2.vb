@@ -23,7 +23,7 @@ Partial Public Class frmGMapEditor
             ' Nothing is ignored, so the previous application, connections and data stay in place.
             If value Is Nothing Then Exit Property
             _App = value
-            Me.KryptonManager = _App.System.KryptonManager
+            ' Me.KryptonManager = _App.System.KryptonManager (002 clsApplication_System carries no KryptonManager)
             ' Connections are built before RefreshData, so the refresh sees the current sources.
             ConnectDatabase()
             RefreshData()
@@ -48,22 +48,22 @@ Partial Public Class frmGMapEditor
     ''' </summary>
     Private Sub ConnectDatabase()
         Try
-            If Application.Map.GMap_CacheServerConnectionString.Trim <> "" Then
+            If Application.Parameter.ConnectionStringWebTileServer.Value.Trim <> "" Then
                 _OLEDBConnectionGMAP = New System.Data.OleDb.OleDbConnection
                 ' OLE DB providers take the value SSPI for Windows login, so the SqlClient form
                 ' "Integrated Security=True" is rewritten before opening.
                 _OLEDBConnectionGMAP.ConnectionString = "Provider=SQLOLEDB.1;Persist Security Info=False;" & _
-                                                        Application.Map.GMap_CacheServerConnectionString.Replace("Integrated Security=True", "Integrated Security=SSPI")
+                                                        Application.Parameter.ConnectionStringWebTileServer.Value.Replace("Integrated Security=True", "Integrated Security=SSPI")
                 _OLEDBConnectionGMAP.Open()
             Else
                 _OLEDBConnectionGMAP = Nothing
             End If
 
-            If Application.Map.GMap_LocalCacheFile.Trim <> "" Then
+            If Application.Parameter.WebTileFileCache.Value.Trim <> "" Then
                 ' The setting is joined to "TileDBv5\en\Data.gmdb" with no separator, so it must
                 ' end in a backslash: "C:\Cache\" gives "C:\Cache\TileDBv5\en\Data.gmdb". The same
                 ' path is shown in FillPropertys and must stay in step.
-                _SQLiteConnection = _App.NetObjects.Access.ConnectDatabase(Application.Map.GMap_LocalCacheFile & "TileDBv5\en\Data.gmdb", "", True, False)
+                _SQLiteConnection = _App.NetObjects.Access.ConnectDatabase(Application.Parameter.WebTileFileCache.Value & "TileDBv5\en\Data.gmdb", "", True, False)
                 ' A Nothing result leaves the form with no local source, and no exception is
                 ' raised.
                 If _SQLiteConnection IsNot Nothing Then _SQLiteConnection.Open()
@@ -154,7 +154,7 @@ Partial Public Class frmGMapEditor
             '== Allgemeine Verbindungseigenschaften
             '== 
             If _OLEDBConnectionGMAP IsNot Nothing Then
-                _PropertyItems.Add(New clsPropertyGridItem("Allgemeine Daten", "Verbindung", Application.Map.GMap_CacheServerConnectionStringText, GetType(System.String), True, True, "Verbindungszeichenfolge der Datenbankverbindung"))
+                _PropertyItems.Add(New clsPropertyGridItem("Allgemeine Daten", "Verbindung", Application.Map.GMap_ServerCacheConnectionStringText, GetType(System.String), True, True, "Verbindungszeichenfolge der Datenbankverbindung"))
                 rTableName = "GMapNETcache"
                 ' The server table may lack InsertDate. Then rDateField stays empty and all oldest
                 ' and newest date rows are left out. The local Tiles table always uses CacheTime.
@@ -164,7 +164,7 @@ Partial Public Class frmGMapEditor
                 rSourceConnection = _OLEDBConnectionGMAP
 
             ElseIf _SQLiteConnection IsNot Nothing Then
-                _PropertyItems.Add(New clsPropertyGridItem("Allgemeine Daten", "Datenbank", Application.Map.GMap_LocalCacheFile & "TileDBv5\en\Data.gmdb", GetType(System.String), True, True, "Pfad zur Cache-Datenbank für WebTileServer-Kartenkacheln"))
+                _PropertyItems.Add(New clsPropertyGridItem("Allgemeine Daten", "Datenbank", Application.Parameter.WebTileFileCache.Value & "TileDBv5\en\Data.gmdb", GetType(System.String), True, True, "Pfad zur Cache-Datenbank für WebTileServer-Kartenkacheln"))
                 rTableName = "Tiles"
                 rDateField = "CacheTime"
                 rSourceConnection = _SQLiteConnection

@@ -57,7 +57,7 @@ Partial Public Class frmGMapEditor
     ''' Lets the user pick the target .sdf file. The dialog opens in the folder of the last export
     ''' file, and the new path is saved before the text box is set.
     ''' </summary>
-    Private Sub txtExportFile_ButtonClick()
+    Private Sub txtExportFile_ButtonClick() Handles txtExportFile.ButtonClick
         Dim MyDialog As New SaveFileDialog
         Dim strFile As String
         Dim objTestFile As FileInfo
@@ -99,7 +99,7 @@ Partial Public Class frmGMapEditor
     ''' <summary>
     ''' Lets the user pick the .sdf file to import, starting in the folder of the last import file.
     ''' </summary>
-    Private Sub txtImportFile_ButtonClick()
+    Private Sub txtImportFile_ButtonClick() Handles txtImportFile.ButtonClick
         Dim MyDialog As New OpenFileDialog
         Dim strFile As String
         Dim objTestFile As FileInfo
@@ -210,7 +210,7 @@ Partial Public Class frmGMapEditor
                     If oObj.Item("Tile") Is Nothing Then
                         strValue = ""
                     Else
-                        strValue = clsGlobalFunctions.ByteArrayToString(oObj.Item("Tile"))
+                        strValue = NORNERIO.Standard.Components.clsGlobalFunctions.ByteArrayToString(oObj.Item("Tile"))
                     End If
                     InsertDate = CType(oObj.Item("InsertDate"), Date)
                     lID += 1
@@ -266,7 +266,7 @@ Partial Public Class frmGMapEditor
                     For Each oColumn In oDBobj.Tables(0).Columns
                         If Not oObj.IsNull(oColumn.ColumnName) Then
                             If oColumn.ColumnName = "Tile" Then
-                                strValue = clsGlobalFunctions.ByteArrayToString(oObj.Item(oColumn.ColumnName))
+                                strValue = NORNERIO.Standard.Components.clsGlobalFunctions.ByteArrayToString(oObj.Item(oColumn.ColumnName))
                                 oXMLobj.WriteAttributeString(oColumn.ColumnName, strValue)
                             Else
                                 oXMLobj.WriteAttributeString(oColumn.ColumnName, oObj.Item(oColumn.ColumnName).ToString)

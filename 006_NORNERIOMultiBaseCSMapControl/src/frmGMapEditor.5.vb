@@ -46,7 +46,7 @@ Partial Public Class frmGMapEditor
             ' fails.
             _App.NetObjects.Registry.Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "txtImportFile", Me.txtImportFile.Value)
 
-            Connection = _App.NetObjects.Access.ConnectDatabase(Me.txtImportFile.Value)
+            Connection = _App.NetObjects.Access.ConnectDataBase_File(Me.txtImportFile.Value)
             If Connection Is Nothing Then
                 MessageBox.Show("Die Importdatei konnte nicht geöffnet werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.cmdExportData.Enabled = True
@@ -113,7 +113,7 @@ Partial Public Class frmGMapEditor
                     Me.pgrStatus.PerformStep()
                     ' DoEvents lets the cancel button's click run between rows; without it
                     ' _WorkStatus would never change during the loop.
-                    Application.DoEvents()
+                    System.Windows.Forms.Application.DoEvents()
 
                     ' A missing or unparsable date is passed on as Nothing, not as a default date.
                     If IsDate(DataRow("InsertDate")) Then
@@ -149,7 +149,7 @@ Partial Public Class frmGMapEditor
                     ' Non-numeric fields were set to 0 above, so such rows land here and are not
                     ' imported. A row is imported only when all four values are above 0.
                     If Zoom > 0 And MapType > 0 And X > 0 And Y > 0 Then
-                        Tile = StringToByteArray(DataRow("Tile"))
+                        Tile = NORNERIO.Standard.Components.clsGlobalFunctions.StringToByteArray(DataRow("Tile"))
                         Me.ImportTileToDB(MapType, Zoom, X, Y, Tile, InsertDate, True)
                     End If
                 Next
@@ -399,7 +399,7 @@ Partial Public Class frmGMapEditor
                         ' The step happens before the skip check and the download, so skipped and
                         ' failed tiles also advance the bar.
                         Me.pgrStatus.PerformStep()
-                        Application.DoEvents()
+                        System.Windows.Forms.Application.DoEvents()
 
                         KeyExist = True
 

@@ -102,7 +102,7 @@ Public Class ctlListenspalten
     Private Function FillList() As Boolean
         Dim oItem As New ComponentFactory.Krypton.Toolkit.KryptonListItem
         Dim index As Integer = 0
-        Dim index2 As eBundeslaender = eBundeslaender.Bundesrepublik
+        Dim index2 As eBundeslaender = eBundeslaender.Deutschland
         Dim lngAdded As Integer = 0
         Dim bln As Boolean = False
         Dim bl As clsBundesland = Nothing
@@ -159,7 +159,7 @@ Public Class ctlListenspalten
                     Case 2
                         index2 = eBundeslaender.Berlin : bln = _ColumnSettings.RL20002
                     Case 3
-                        index2 = eBundeslaender.BadenWuerttemberg : bln = _ColumnSettings.RL20017
+                        index2 = eBundeslaender.Baden_Wuerttemberg : bln = _ColumnSettings.RL20017
                     Case 4
                         index2 = eBundeslaender.Bayern : bln = _ColumnSettings.RL20003
                     Case 5
@@ -169,25 +169,25 @@ Public Class ctlListenspalten
                     Case 7
                         index2 = eBundeslaender.Hamburg : bln = _ColumnSettings.RL20006
                     Case 8
-                        index2 = eBundeslaender.MecklenburgVorpommern : bln = _ColumnSettings.RL20007
+                        index2 = eBundeslaender.Mecklenburg_Vorpommern : bln = _ColumnSettings.RL20007
                     Case 9
                         index2 = eBundeslaender.Niedersachsen : bln = _ColumnSettings.RL20008
                     Case 10
-                        index2 = eBundeslaender.NordrheinWestfalen : bln = _ColumnSettings.RL20009
+                        index2 = eBundeslaender.Nordrhein_Westfalen : bln = _ColumnSettings.RL20009
                     Case 11
-                        index2 = eBundeslaender.RheinlandPfalz : bln = _ColumnSettings.RL20010
+                        index2 = eBundeslaender.Rheinland_Pfalz : bln = _ColumnSettings.RL20010
                     Case 12
                         index2 = eBundeslaender.Saarland : bln = _ColumnSettings.RL20011
                     Case 13
                         index2 = eBundeslaender.Sachsen : bln = _ColumnSettings.RL20012
                     Case 14
-                        index2 = eBundeslaender.SachsenAnhalt : bln = _ColumnSettings.RL20013
+                        index2 = eBundeslaender.Sachsen_Anhalt : bln = _ColumnSettings.RL20013
                     Case 15
-                        index2 = eBundeslaender.SchleswigHolstein : bln = _ColumnSettings.RL20014
+                        index2 = eBundeslaender.Schleswig_Holstein : bln = _ColumnSettings.RL20014
                     Case 16
-                        index2 = eBundeslaender.Thueringen : bln = _ColumnSettings.RL20015
+                        index2 = eBundeslaender.Thüringen : bln = _ColumnSettings.RL20015
                     Case 17
-                        index2 = eBundeslaender.Bundesrepublik : bln = _ColumnSettings.RL20016
+                        index2 = eBundeslaender.Deutschland : bln = _ColumnSettings.RL20016
                 End Select
 
                 bl = New clsBundesland(index2)
@@ -241,31 +241,31 @@ Public Class ctlListenspalten
                     ' On a single-line If, every statement after Then belongs to the condition.
                     ' Under Access, none of text, tag or bln is set, the item keeps Tag Nothing,
                     ' and the check below skips it.
-                    Case 32 : If _App.Database.DBMS <> eDBMS.Access Then oItem.ShortText = "Reproduktion" : oItem.Tag = "Reproduktion" : bln = _ColumnSettings.Reproduktion
+                    Case 32 : If _App.Database.DBMS <> eDBMS.eAccess Then oItem.ShortText = "Reproduktion" : oItem.Tag = "Reproduktion" : bln = _ColumnSettings.Reproduktion
                     Case 33 : oItem.ShortText = "Herkunft" : oItem.Tag = "Herkunft" : bln = _ColumnSettings.Herkunft
                     Case 34 : oItem.ShortText = "Kontakt" : oItem.Tag = "Kontakt" : bln = _ColumnSettings.Kontakt
                     Case 35 : oItem.ShortText = "Erfassungstyp" : oItem.Tag = "Erfassungstyp" : bln = _ColumnSettings.Erfassungstyp
-                    Case 36 : If _App.Database.DBMS <> eDBMS.Access Then oItem.ShortText = "Erfassungsname" : oItem.Tag = "Erfassungsname" : bln = _ColumnSettings.Erfassungsname
-                    Case 37 : If _App.Database.DBMS <> eDBMS.Access Then oItem.ShortText = "Weitere Beobachter" : oItem.Tag = "WeitereBeobachter" : bln = _ColumnSettings.WeitereBeobachter
-                    Case 38 : If _App.Database.DBMS <> eDBMS.Access Then oItem.ShortText = "Qualität" : oItem.Tag = "Qualitaet" : bln = _ColumnSettings.Qualitaet
+                    Case 36 : If _App.Database.DBMS <> eDBMS.eAccess Then oItem.ShortText = "Erfassungsname" : oItem.Tag = "Erfassungsname" : bln = _ColumnSettings.Erfassungsname
+                    Case 37 : If _App.Database.DBMS <> eDBMS.eAccess Then oItem.ShortText = "Weitere Beobachter" : oItem.Tag = "WeitereBeobachter" : bln = _ColumnSettings.WeitereBeobachter
+                    Case 38 : If _App.Database.DBMS <> eDBMS.eAccess Then oItem.ShortText = "Qualität" : oItem.Tag = "Qualitaet" : bln = _ColumnSettings.Qualitaet
                     Case 39 : oItem.ShortText = "Sammlung" : oItem.Tag = "Sammlung" : bln = _ColumnSettings.Sammlung
                     ' VB's And does not short-circuit, so both AppType and DBMS are evaluated even
                     ' when the first test fails. _App.Version and _App.Database must both be set
                     ' here.
-                    Case 40 : If _App.Version.AppType = eAppType.atServer4 And Not _App.Database.DBMS = eDBMS.Access Then oItem.ShortText = "Atlas" : oItem.Tag = "Atlas" : bln = _ColumnSettings.Atlas
-                    Case 41 : If _App.Version.AppType = eAppType.atServer4 And Not _App.Database.DBMS = eDBMS.Access Then oItem.ShortText = "Herausgabegenauigkeit" : oItem.Tag = "Herausgabegenauigkeit" : bln = _ColumnSettings.Herausgabegenauigkeit
-                    Case 42 : If _App.Version.AppType = eAppType.atServer4 And Not _App.Database.DBMS = eDBMS.Access Then oItem.ShortText = "Verwendung" : oItem.Tag = "Verwendung" : bln = _ColumnSettings.Verwendung
+                    Case 40 : If _App.Version.AppType = clsEnums.eAppType.Server And Not _App.Database.DBMS = eDBMS.eAccess Then oItem.ShortText = "Atlas" : oItem.Tag = "Atlas" : bln = _ColumnSettings.Atlas
+                    Case 41 : If _App.Version.AppType = clsEnums.eAppType.Server And Not _App.Database.DBMS = eDBMS.eAccess Then oItem.ShortText = "Herausgabegenauigkeit" : oItem.Tag = "Herausgabegenauigkeit" : bln = _ColumnSettings.Herausgabegenauigkeit
+                    Case 42 : If _App.Version.AppType = clsEnums.eAppType.Server And Not _App.Database.DBMS = eDBMS.eAccess Then oItem.ShortText = "Verwendung" : oItem.Tag = "Verwendung" : bln = _ColumnSettings.Verwendung
                     ' The label differs from the tag. ItemCheck matches on the tag Allochthonie.
                     Case 43 : oItem.ShortText = "Angesalbt" : oItem.Tag = "Allochthonie" : bln = _ColumnSettings.Allochthonie
                     Case 44 : oItem.ShortText = "Anzahl" : oItem.Tag = "Anzahl" : bln = _ColumnSettings.Anzahl
                     Case 45 : oItem.ShortText = "Einheit" : oItem.Tag = "Einheit" : bln = _ColumnSettings.Einheit
-                    Case 46 : If _App.Database.DBMS <> eDBMS.Access Then oItem.ShortText = "Besatz" : oItem.Tag = "Besatz" : bln = _ColumnSettings.Besatz
-                    Case 47 : If _App.Database.DBMS <> eDBMS.Access Then oItem.ShortText = "Revierstatus" : oItem.Tag = "Revierstatus" : bln = _ColumnSettings.Revierstatus
-                    Case 48 : If _App.Database.DBMS <> eDBMS.Access Then oItem.ShortText = "Quartiertyp" : oItem.Tag = "Quartiertyp" : bln = _ColumnSettings.Quartiertyp
-                    Case 49 : If _App.Database.DBMS <> eDBMS.Access Then oItem.ShortText = "Stadium" : oItem.Tag = "Stadium" : bln = _ColumnSettings.Stadium
-                    Case 50 : If _App.Database.DBMS <> eDBMS.Access Then oItem.ShortText = "Substrat" : oItem.Tag = "Substrat" : bln = _ColumnSettings.Substrat
-                    Case 51 : If _App.Database.DBMS <> eDBMS.Access Then oItem.ShortText = "Substratzustand" : oItem.Tag = "Substratzustand" : bln = _ColumnSettings.Substratzustand
-                    Case 52 : If _App.Database.DBMS <> eDBMS.Access Then oItem.ShortText = "Wuchsstelle" : oItem.Tag = "Wuchsstelle" : bln = _ColumnSettings.Wuchsstelle
+                    Case 46 : If _App.Database.DBMS <> eDBMS.eAccess Then oItem.ShortText = "Besatz" : oItem.Tag = "Besatz" : bln = _ColumnSettings.Besatz
+                    Case 47 : If _App.Database.DBMS <> eDBMS.eAccess Then oItem.ShortText = "Revierstatus" : oItem.Tag = "Revierstatus" : bln = _ColumnSettings.Revierstatus
+                    Case 48 : If _App.Database.DBMS <> eDBMS.eAccess Then oItem.ShortText = "Quartiertyp" : oItem.Tag = "Quartiertyp" : bln = _ColumnSettings.Quartiertyp
+                    Case 49 : If _App.Database.DBMS <> eDBMS.eAccess Then oItem.ShortText = "Stadium" : oItem.Tag = "Stadium" : bln = _ColumnSettings.Stadium
+                    Case 50 : If _App.Database.DBMS <> eDBMS.eAccess Then oItem.ShortText = "Substrat" : oItem.Tag = "Substrat" : bln = _ColumnSettings.Substrat
+                    Case 51 : If _App.Database.DBMS <> eDBMS.eAccess Then oItem.ShortText = "Substratzustand" : oItem.Tag = "Substratzustand" : bln = _ColumnSettings.Substratzustand
+                    Case 52 : If _App.Database.DBMS <> eDBMS.eAccess Then oItem.ShortText = "Wuchsstelle" : oItem.Tag = "Wuchsstelle" : bln = _ColumnSettings.Wuchsstelle
                     Case 53 : oItem.ShortText = "Details zur Anzahl" : oItem.Tag = "Details" : bln = _ColumnSettings.Details
                     Case 54 : oItem.ShortText = "Anzahl männlich" : oItem.Tag = "AnzahlMaennl" : bln = _ColumnSettings.AnzahlMaennl
                     Case 55 : oItem.ShortText = "Anzahl weiblich" : oItem.Tag = "AnzahlWeibl" : bln = _ColumnSettings.AnzahlWeibl
@@ -276,10 +276,10 @@ Public Class ctlListenspalten
                     Case 60 : oItem.ShortText = "Filter" : oItem.Tag = "Flag_Filter" : bln = _ColumnSettings.Flag_Filter
                     ' Depends on the numeric order of eAppType: every value above atServerPro3
                     ' shows the export flag.
-                    Case 61 : If _App.Version.AppType > eAppType.atServerPro3 Then oItem.ShortText = "Export" : oItem.Tag = "Flag_Export" : bln = _ColumnSettings.Flag_Export
+                    Case 61 : If _App.Version.AppType > clsEnums.eAppType.Professional Then oItem.ShortText = "Export" : oItem.Tag = "Flag_Export" : bln = _ColumnSettings.Flag_Export
                     ' The lock column is offered only when three things hold: AppType is
                     ' atServer4, the user has AllowLockItems, and the DBMS is SQL.
-                    Case 62 : If _App.Version.AppType = eAppType.atServer4 And _App.UserRights.AllowLockItems And _App.Database.DBMS = eDBMS.SQL Then oItem.ShortText = "Änderungsschutz" : oItem.Tag = "ID_LockType" : bln = _ColumnSettings.ID_LockType
+                    Case 62 : If _App.Version.AppType = clsEnums.eAppType.Server And _App.UserRights.AllowLockItems And _App.Database.DBMS = eDBMS.eSQLServer Then oItem.ShortText = "Änderungsschutz" : oItem.Tag = "ID_LockType" : bln = _ColumnSettings.ID_LockType
                     Case 63 : oItem.ShortText = "Synchronisation" : oItem.Tag = "Flag_Service" : bln = _ColumnSettings.Flag_Service
                     Case 64 : oItem.ShortText = "Erstellungsdatum" : oItem.Tag = "Date_Create" : bln = _ColumnSettings.Date_Create
                     Case 65 : oItem.ShortText = "Änderungsdatum" : oItem.Tag = "Date_Changed" : bln = _ColumnSettings.Date_Changed
@@ -295,7 +295,7 @@ Public Class ctlListenspalten
             Next index
 
             ' The bat measurement columns are offered only when the database is not Access.
-            If _App.Database.DBMS <> eDBMS.Access Then
+            If _App.Database.DBMS <> eDBMS.eAccess Then
                 For index = 1 To 27
                     ' Number 5 has no Case and adds nothing.
                     Select Case index
@@ -311,7 +311,7 @@ Public Class ctlListenspalten
                         Case 11 : oItem.ShortText = "Publiziert" : oItem.Tag = "Flag_Publiziert" : bln = _ColumnSettings.Flag_Publiziert
                         Case 12 : oItem.ShortText = "Benachrichtigt" : oItem.Tag = "Flag_Benachrichtigt" : bln = _ColumnSettings.Flag_Benachrichtigt
                         Case 13 : oItem.ShortText = "Aktenzeichen" : oItem.Tag = "Aktenzeichen" : bln = _ColumnSettings.Aktenzeichen
-                        Case 14 : If _App.Version.AppType = eAppType.atServer4 And Not _App.Database.DBMS = eDBMS.Access Then oItem.ShortText = "Zentrale" : oItem.Tag = "Zentrale" : bln = _ColumnSettings.Zentrale
+                        Case 14 : If _App.Version.AppType = clsEnums.eAppType.Server And Not _App.Database.DBMS = eDBMS.eAccess Then oItem.ShortText = "Zentrale" : oItem.Tag = "Zentrale" : bln = _ColumnSettings.Zentrale
                         Case 15 : oItem.ShortText = "BatBase Biotop" : oItem.Tag = "BatBase_Biotop" : bln = _ColumnSettings.BatBase_Biotop
                         Case 16 : oItem.ShortText = "Habitat" : oItem.Tag = "Habitat" : bln = _ColumnSettings.Habitat
                         Case 17 : oItem.ShortText = "Zeitdifferenz" : oItem.Tag = "Zeitdifferenz" : bln = _ColumnSettings.Zeitdifferenz

@@ -35,7 +35,7 @@ Public Class ctlMapExport
             ' the panel as changed nor copies half-filled boxes back into the properties.
             _NoToDo = True
             ' We load data from the registry
-            _MapExportProperties.LoadFromRegistry()
+            _MapExportProperties = New clsBeobachtungenMapExportProperties
 
             ' And store it in text boxes
             txtLegendeFile.Value = _MapExportProperties.Legende
@@ -129,7 +129,7 @@ Public Class ctlMapExport
         ' Opens the dialog at the file already chosen.
         sFileName = txtLegendeFile.Value
 
-        DialogType = NORNERIO.Standard.Controls.Eingabe.eDialogType.Open
+        DialogType = NORNERIO.Standard.Controls.Eingabe.eDialogType.OpenFileDialog
         FileFilter = "Alle unterstützten Bildformate|*.png;*.jpg;*.gif;*.tif"
         Title = "Bilddatei für die Legende auswählen..."
     End Sub
@@ -138,7 +138,7 @@ Public Class ctlMapExport
 
         sFileName = txtLogoFile.Value
 
-        DialogType = NORNERIO.Standard.Controls.Eingabe.eDialogType.Open
+        DialogType = NORNERIO.Standard.Controls.Eingabe.eDialogType.OpenFileDialog
         FileFilter = "Alle unterstützten Bildformate|*.png;*.jpg;*.gif;*.tif"
         Title = "Bilddatei für das Logo auswählen..."
     End Sub

@@ -32,7 +32,7 @@ Partial Class frmOptions
         Me.cmdOK = New ComponentFactory.Krypton.Toolkit.KryptonButton()
         Me.panMain = New System.Windows.Forms.Panel()
         Me.OptionHeader = New ComponentFactory.Krypton.Toolkit.KryptonHeader()
-        Me.CtlDBInfo = New NORNERIO.MultiBaseCS.Options.ctlDBInfo()
+        Me.CtlDBInfo = New NORNERIO.MultiBaseCS.BaseClasses.ctlDBInfo()
         Me.OptionGroup.SuspendLayout()
         Me.panMain.SuspendLayout()
         Me.SuspendLayout()
@@ -152,5 +152,5 @@ Partial Class frmOptions
     Friend WithEvents cmdOK As ComponentFactory.Krypton.Toolkit.KryptonButton
     Friend WithEvents panMain As System.Windows.Forms.Panel
     Friend WithEvents OptionHeader As ComponentFactory.Krypton.Toolkit.KryptonHeader
-    Friend WithEvents CtlDBInfo As NORNERIO.MultiBaseCS.Options.ctlDBInfo
+    Friend WithEvents CtlDBInfo As NORNERIO.MultiBaseCS.BaseClasses.ctlDBInfo
 End Class

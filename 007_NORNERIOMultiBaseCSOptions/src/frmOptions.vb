@@ -90,7 +90,7 @@ Partial Public Class frmOptions
     ''' </summary>
     Public ReadOnly Property ChangeBiotoptypenliste() As Boolean
         Get
-            Return ((Me.ctlOptions IsNot Nothing) AndAlso Me.ctlOptions.ChangeBiotoptypenliste)
+            Return ((Me.ctlOptions IsNot Nothing) AndAlso Me.ctlOptions.HasChanged)
         End Get
     End Property
 
@@ -256,98 +256,98 @@ Partial Public Class frmOptions
                 Case clsOptionen.eOptionSection.AllgemeineEinstellungen
                     If Me.ctlOptions Is Nothing Then
                         Me.ctlOptions = New ctlOptions(Me._App)
-                        Me.ctlOptions.KryptonManager = Me._App.System.KryptonManager
+                        ' Me.ctlOptions.KryptonManager = Me._App.System.KryptonManager (002 pages carry no KryptonManager)
                         Me.OptionGroup.Controls.Add(Me.ctlOptions)
                         Me.ctlOptions.Dock = DockStyle.Fill
                     End If
                 Case clsOptionen.eOptionSection.AktionenPfadangaben
                     If Me.ctlActions Is Nothing Then
                         Me.ctlActions = New ctlActions(Me._App)
-                        Me.ctlActions.KryptonManager = Me._App.System.KryptonManager
+                        ' Me.ctlActions.KryptonManager = Me._App.System.KryptonManager (002 pages carry no KryptonManager)
                         Me.OptionGroup.Controls.Add(Me.ctlActions)
                         Me.ctlActions.Dock = DockStyle.Fill
                     End If
                 Case clsOptionen.eOptionSection.Ansicht
                     If Me.ctlAnsicht Is Nothing Then
                         Me.ctlAnsicht = New ctlAnsicht(Me._App)
-                        Me.ctlAnsicht.KryptonManager = Me._App.System.KryptonManager
+                        ' Me.ctlAnsicht.KryptonManager = Me._App.System.KryptonManager (002 pages carry no KryptonManager)
                         Me.OptionGroup.Controls.Add(Me.ctlAnsicht)
                         Me.ctlAnsicht.Dock = DockStyle.Fill
                     End If
                 Case clsOptionen.eOptionSection.SichtbarkeitEingabefelder
                     If Me.ctlSichtbarkeit Is Nothing Then
                         Me.ctlSichtbarkeit = New ctlSichtbarkeit(Me._App)
-                        Me.ctlSichtbarkeit.KryptonManager = Me._App.System.KryptonManager
+                        ' Me.ctlSichtbarkeit.KryptonManager = Me._App.System.KryptonManager (002 pages carry no KryptonManager)
                         Me.OptionGroup.Controls.Add(Me.ctlSichtbarkeit)
                         Me.ctlSichtbarkeit.Dock = DockStyle.Fill
                     End If
                 Case clsOptionen.eOptionSection.SichtbarkeitEingabefelderGruppe
                     If Me.ctlSichtbarkeitGroup Is Nothing Then
                         Me.ctlSichtbarkeitGroup = New ctlSichtbarkeitGroup(Me._App)
-                        Me.ctlSichtbarkeitGroup.KryptonManager = Me._App.System.KryptonManager
+                        ' Me.ctlSichtbarkeitGroup.KryptonManager = Me._App.System.KryptonManager (002 pages carry no KryptonManager)
                         Me.OptionGroup.Controls.Add(Me.ctlSichtbarkeitGroup)
                         Me.ctlSichtbarkeitGroup.Dock = DockStyle.Fill
                     End If
                 Case clsOptionen.eOptionSection.Pflichtfelder
                     If Me.ctlPflichtfelder Is Nothing Then
                         Me.ctlPflichtfelder = New ctlPflichtfelder(Me._App)
-                        Me.ctlPflichtfelder.KryptonManager = Me._App.System.KryptonManager
+                        ' Me.ctlPflichtfelder.KryptonManager = Me._App.System.KryptonManager (002 pages carry no KryptonManager)
                         Me.OptionGroup.Controls.Add(Me.ctlPflichtfelder)
                         Me.ctlPflichtfelder.Dock = DockStyle.Fill
                     End If
                 Case clsOptionen.eOptionSection.Listenspalten
                     If ctlSpalten Is Nothing Then
                         ctlSpalten = New ctlListenspalten(Me._App)
-                        ctlSpalten.KryptonManager = Me._App.System.KryptonManager
+                        ctlSpalten.KryptonManager = Me.KryptonManager
                         Me.OptionGroup.Controls.Add(ctlSpalten)
                         ctlSpalten.Dock = DockStyle.Fill
                     End If
                 Case clsOptionen.eOptionSection.Fundpunktverortung
                     If Me.ctlFundpunktverortung Is Nothing Then
                         Me.ctlFundpunktverortung = New ctlFundpunktverortung(Me._App)
-                        Me.ctlFundpunktverortung.KryptonManager = Me._App.System.KryptonManager
+                        ' Me.ctlFundpunktverortung.KryptonManager = Me._App.System.KryptonManager (002 pages carry no KryptonManager)
                         Me.OptionGroup.Controls.Add(Me.ctlFundpunktverortung)
                         Me.ctlFundpunktverortung.Dock = DockStyle.Fill
                     End If
                 Case clsOptionen.eOptionSection.Kartenansicht
                     If Me.ctlFundpunktanzeige Is Nothing Then
                         Me.ctlFundpunktanzeige = New ctlFundpunktanzeige(Me._App)
-                        Me.ctlFundpunktanzeige.KryptonManager = Me._App.System.KryptonManager
+                        ' Me.ctlFundpunktanzeige.KryptonManager = Me._App.System.KryptonManager (002 pages carry no KryptonManager)
                         Me.OptionGroup.Controls.Add(Me.ctlFundpunktanzeige)
                         Me.ctlFundpunktanzeige.Dock = DockStyle.Fill
                     End If
                 Case clsOptionen.eOptionSection.Erweiterungen
                     If Me.ctlErweiterungen Is Nothing Then
                         Me.ctlErweiterungen = New ctlErweiterungen(Me._App)
-                        Me.ctlErweiterungen.KryptonManager = Me._App.System.KryptonManager
+                        ' Me.ctlErweiterungen.KryptonManager = Me._App.System.KryptonManager (002 pages carry no KryptonManager)
                         Me.OptionGroup.Controls.Add(Me.ctlErweiterungen)
                         Me.ctlErweiterungen.Dock = DockStyle.Fill
                     End If
                 Case clsOptionen.eOptionSection.BatBase
                     If Me.ctlBatBase Is Nothing Then
                         Me.ctlBatBase = New ctlBatBase(Me._App)
-                        Me.ctlBatBase.KryptonManager = Me._App.System.KryptonManager
+                        ' Me.ctlBatBase.KryptonManager = Me._App.System.KryptonManager (002 pages carry no KryptonManager)
                         Me.OptionGroup.Controls.Add(Me.ctlBatBase)
                         Me.ctlBatBase.Dock = DockStyle.Fill
                     End If
                 Case clsOptionen.eOptionSection.Proxy
                     If Me.ctlProxy Is Nothing Then
                         Me.ctlProxy = New ctlProxy(Me._App)
-                        Me.ctlProxy.KryptonManager = Me._App.System.KryptonManager
+                        ' Me.ctlProxy.KryptonManager = Me._App.System.KryptonManager (002 pages carry no KryptonManager)
                         Me.OptionGroup.Controls.Add(Me.ctlProxy)
                         Me.ctlProxy.Dock = DockStyle.Fill
                     End If
                 Case clsOptionen.eOptionSection.Benutzerverwaltung
                     If ctlUserVerwaltung Is Nothing Then
                         ctlUserVerwaltung = New ctlBenutzerverwaltung(Me._App)
-                        ctlUserVerwaltung.KryptonManager = Me._App.System.KryptonManager
+                        ' ctlUserVerwaltung.KryptonManager = Me._App.System.KryptonManager (002 pages carry no KryptonManager)
                         Me.OptionGroup.Controls.Add(ctlUserVerwaltung)
                         ctlUserVerwaltung.Dock = DockStyle.Fill
                     End If
                 Case clsOptionen.eOptionSection.Datenbankbenutzer
                     If Me.ctlDBUser Is Nothing Then
                         Me.ctlDBUser = New ctlDBUser(Me._App)
-                        Me.ctlDBUser.KryptonManager = Me._App.System.KryptonManager
+                        ' Me.ctlDBUser.KryptonManager = Me._App.System.KryptonManager (002 pages carry no KryptonManager)
                         Me.OptionGroup.Controls.Add(Me.ctlDBUser)
                         Me.ctlDBUser.Dock = DockStyle.Fill
                     End If
@@ -355,12 +355,12 @@ Partial Public Class frmOptions
                 ' here. The application is assigned on every selection instead.
                 Case clsOptionen.eOptionSection.Datenbankinformationen
                     Me.CtlDBInfo.Application = _App
-                    Me.CtlDBInfo.KryptonManager = Me._App.System.KryptonManager
+                    ' Me.CtlDBInfo.KryptonManager = Me._App.System.KryptonManager (002 pages carry no KryptonManager)
                     Me.CtlDBInfo.Dock = DockStyle.Fill
                 Case clsOptionen.eOptionSection.Lizenzinformationen
                     If Me.ctlLicense Is Nothing Then
                         Me.ctlLicense = New ctlLicense(Me._App)
-                        Me.ctlLicense.KryptonManager = Me._App.System.KryptonManager
+                        ' Me.ctlLicense.KryptonManager = Me._App.System.KryptonManager (002 pages carry no KryptonManager)
                         Me.OptionGroup.Controls.Add(Me.ctlLicense)
                         Me.ctlLicense.Dock = DockStyle.Fill
                     End If
@@ -375,7 +375,7 @@ Partial Public Class frmOptions
                 Case clsOptionen.eOptionSection.KartenExportEinstellungen
                     If ctlMapExportSettings Is Nothing Then
                         ctlMapExportSettings = New ctlMapExport
-                        ctlMapExportSettings.KryptonManager = Me._App.System.KryptonManager
+                        ctlMapExportSettings.KryptonManager = Me.KryptonManager
                         Me.OptionGroup.Controls.Add(ctlMapExportSettings)
                         ctlMapExportSettings.Dock = DockStyle.Fill
                     End If
@@ -508,8 +508,8 @@ Partial Public Class frmOptions
             Try
                 Me._App = value
 
-                Me.KryptonManager = Me._App.System.KryptonManager
-                Me.lstMain.PaletteMode = Me._App.System.KryptonPaletteMode
+                ' Me.KryptonManager = Me._App.System.KryptonManager (clsApplication_System has no KryptonManager)
+                ' Me.lstMain.PaletteMode = Me._App.System.KryptonPaletteMode
 
                 Dim oListitem As New ComponentFactory.Krypton.Toolkit.KryptonListItem
                 Dim bSkip As Boolean = False
@@ -554,19 +554,19 @@ Partial Public Class frmOptions
                             oListitem.ShortText = "Proxy-Einstellungen"
                             ' The server app type gets neither proxy settings nor user
                             ' administration.
-                            If Me._App.Version.AppType = BaseClasses.ModuleConstApp.eAppVersion.MBCS_SERVER Then
+                            If Me._App.Version.AppType = clsEnums.eAppType.Server Then
                                 bSkip = True
                             End If
                         Case clsOptionen.eOptionSection.Benutzerverwaltung
                             oListitem.ShortText = "Benutzerverwaltung"
-                            If Me._App.Version.AppType = BaseClasses.ModuleConstApp.eAppVersion.MBCS_SERVER Then
+                            If Me._App.Version.AppType = clsEnums.eAppType.Server Then
                                 bSkip = True
                             End If
                         Case clsOptionen.eOptionSection.Datenbankbenutzer
                             oListitem.ShortText = "Datenbankbenutzer"
                             ' Database users are listed only when the app type is neither server
                             ' nor standalone.
-                            If Me._App.Version.AppType = BaseClasses.ModuleConstApp.eAppVersion.MBCS_SERVER Or Me._App.Version.AppType = BaseClasses.ModuleConstApp.eAppVersion.MBCS_STANDALONE Then
+                            If Me._App.Version.AppType = clsEnums.eAppType.Server Or Me._App.Version.AppType = clsEnums.eAppType.Home Then
                                 bSkip = True
                             End If
                         Case clsOptionen.eOptionSection.Datenbankinformationen

@@ -15,6 +15,8 @@ Namespace NORNERIO.MultiBaseCS.Tables
         Public Property DataType As Type = Nothing
         Public Property DefaultVisible As Boolean = False
         Public Property SQLField As Boolean = True
+        ''' <summary>Offered in the IntelliSense of the SQL filter editor even when its table does not offer all fields.</summary>
+        Public Property IsIntelliSense As Boolean = False
         Public Property AllowNull As Boolean = True
         Public Property ExcludeIndex As Boolean = False
         Public Property ExcludeIndexOnAccess As Boolean = False

@@ -2379,6 +2379,172 @@ Namespace NORNERIO.MultiBaseCS.Tables
                     AddField_Visible(False, False, False)
                     AddField_Reference(False, False, False, "", "", "", "")
 
+                Case clsTables.eTables.tblFilterDaten
+                    AddField_GUID("GUID_Daten", False, False, False, False, "", "")
+                    _Fields.Add(New clsField(_Table.TableName, "Flag_Filter", "Flag_Filter", GetType(Boolean)) With {.DefaultValue = "0"})
+
+                Case clsTables.eTables.tblFilterOrte
+                    AddField_GUID("GUID_Ort", False, False, False, False, "", "")
+                    _Fields.Add(New clsField(_Table.TableName, "Flag_Filter", "Flag_Filter", GetType(Boolean)) With {.DefaultValue = "0"})
+
+                Case clsTables.eTables.tblGruppen
+                    AddField_GUID("GUID_Gruppe", False, False, False, False, "", "")
+                    _Fields.Add(New clsField(_Table.TableName, "Bezeichnung", "Bezeichnung", GetType(String)))
+                    _Fields.Add(New clsField(_Table.TableName, "Beschreibung", "Beschreibung", GetType(String)) With {.FieldLength = 0, .AllowNull = True, .ExcludeIndex = True})
+
+                Case clsTables.eTables.tblGruppenDaten
+                    AddField_GUID("GUID_Gruppe", False, False, False, False, "I_GruppenDaten_GUID_Gruppe", "")
+                    AddField_GUID("GUID_Daten", False, False, False, False, "", "")
+
+                Case clsTables.eTables.tblGruppenDokumenteDaten
+                    AddField_GUID("GUID_Gruppe", False, False, False, False, "I_GrpDokDaten_GUID_Gruppe", "")
+                    AddField_GUID("GUID_Daten", False, False, False, False, "I_GrpDokDaten_GUID_Daten", "")
+                    AddField_GUID("GUID_File", False, False, False, False, "I_GrpDokDaten_GUID_File", "")
+
+                Case clsTables.eTables.tblGruppenDokumenteFormulareDaten
+                    AddField_GUID("GUID_Gruppe", False, False, False, False, "I_GrpDokForm_GUID_Gruppe", "")
+                    AddField_GUID("GUID_Daten", False, False, False, False, "I_GrpDokForm_GUID_Daten", "")
+                    AddField_GUID("GUID_File", False, False, False, False, "I_GrpDokForm_GUID_File", "")
+
+                Case clsTables.eTables.tblGruppenDokumenteTextbausteineDaten
+                    AddField_GUID("GUID_Gruppe", False, False, False, False, "I_GrpDokText_GUID_Gruppe", "")
+                    AddField_GUID("GUID_Daten", False, False, False, False, "I_GrpDokText_GUID_Daten", "")
+                    AddField_GUID("GUID_Textbaustein", False, False, False, False, "I_GrpDokText_GUID_Textbaust", "")
+
+                Case clsTables.eTables.tblGruppenOrte
+                    AddField_GUID("GUID_Gruppe", False, False, False, False, "", "")
+                    AddField_GUID("GUID_Ort", False, False, False, False, "", "")
+
+                Case clsTables.eTables.tblGruppenProjekte
+                    AddField_GUID("GUID_Gruppe", False, False, False, False, "I_GruppenProj_GUID_Gruppe", "")
+                    _Fields.Add(New clsField(_Table.TableName, "ID_Projekt", "ID_Projekt", GetType(Integer)) With {.AllowNull = False, .IndexName = "I_GruppenProj_ID_Projekt"})
+
+                Case clsTables.eTables.tblLayerDaten
+                    AddField_GUID("GUID_Layer", False, False, False, False, "", "")
+                    AddField_GUID("GUID_Daten", False, False, False, False, "", "")
+
+                Case clsTables.eTables.tblLayerKategorien
+                    AddField_GUID("GUID_Layer", False, False, False, False, "", "")
+                    _Fields.Add(New clsField(_Table.TableName, "Bezeichnung", "Bezeichnung", GetType(String)))
+                    _Fields.Add(New clsField(_Table.TableName, "ID_Sort", "ID_Sort", GetType(Integer)))
+
+                Case clsTables.eTables.tblLayerOrte
+                    AddField_GUID("GUID_Layer", False, False, False, False, "", "")
+                    AddField_GUID("GUID_Ort", False, False, False, False, "", "")
+
+                Case clsTables.eTables.tblLayerProjekte
+                    AddField_GUID("GUID_Layer", False, False, False, False, "", "")
+                    _Fields.Add(New clsField(_Table.TableName, "ID_Projekt", "ID_Projekt", GetType(Integer)) With {.AllowNull = False})
+
+                Case clsTables.eTables.tblOptionen
+                    AddField_GUID("GUID_Option", False, False, False, False, "", "")
+                    _Fields.Add(New clsField(_Table.TableName, "ID_User", "ID_User", GetType(Integer)))
+                    _Fields.Add(New clsField(_Table.TableName, "Bezeichnung", "Bezeichnung", GetType(String)))
+                    _Fields.Add(New clsField(_Table.TableName, "Wert", "Wert", GetType(String)) With {.FieldLength = 0, .AllowNull = True, .ExcludeIndex = True})
+
+                Case clsTables.eTables.tblRegister
+                    AddField_GUID("GUID_Register", False, False, False, False, "", "")
+                    _Fields.Add(New clsField(_Table.TableName, "Bezeichnung", "Bezeichnung", GetType(String)))
+                    _Fields.Add(New clsField(_Table.TableName, "ID_Sort", "ID_Sort", GetType(Integer)))
+
+                Case clsTables.eTables.tblStichwoerter
+                    AddField_GUID("GUID_Stichwort", False, False, False, False, "", "")
+                    _Fields.Add(New clsField(_Table.TableName, "Stichwort", "Stichwort", GetType(String)))
+
+                Case clsTables.eTables.tblStichwoerterDaten
+                    AddField_GUID("GUID_Stichwort", False, False, False, False, "I_StichwDaten_GUID_Stichwort", "")
+                    AddField_GUID("GUID_Daten", False, False, False, False, "I_StichwDaten_GUID_Daten", "")
+
+                Case clsTables.eTables.tblStichwoerterOrte
+                    AddField_GUID("GUID_Stichwort", False, False, False, False, "I_StichwOrte_GUID_Stichwort", "")
+                    AddField_GUID("GUID_Ort", False, False, False, False, "I_StichwOrte_GUID_Ort", "")
+
+                Case clsTables.eTables.tblStichwoerterProjekte
+                    AddField_GUID("GUID_Stichwort", False, False, False, False, "I_StichwProj_GUID_Stichwort", "")
+                    _Fields.Add(New clsField(_Table.TableName, "ID_Projekt", "ID_Projekt", GetType(Integer)) With {.AllowNull = False, .IndexName = "I_StichwProj_ID_Projekt"})
+
+                Case clsTables.eTables.tblTablesVisibility
+                    _Fields.Add(New clsField(_Table.TableName, "ID_User", "ID_User", GetType(Integer)) With {.AllowNull = False})
+                    _Fields.Add(New clsField(_Table.TableName, "TableName", "TableName", GetType(String)) With {.AllowNull = False})
+                    _Fields.Add(New clsField(_Table.TableName, "Flag_Visible", "Flag_Visible", GetType(Boolean)) With {.DefaultValue = "0"})
+
+                Case clsTables.eTables.tblTags
+                    AddField_GUID("GUID_Tag", False, False, False, False, "", "")
+                    _Fields.Add(New clsField(_Table.TableName, "Tag", "Tag", GetType(String)))
+
+                Case clsTables.eTables.tblTempDaten
+                    AddField_GUID("GUID_Daten", False, False, False, False, "", "")
+
+                Case clsTables.eTables.tblTempOrte
+                    AddField_GUID("GUID_Ort", False, False, False, False, "", "")
+
+                Case clsTables.eTables.tblTempProjekte
+                    _Fields.Add(New clsField(_Table.TableName, "ID_Projekt", "ID_Projekt", GetType(Integer)) With {.AllowNull = False})
+
+                Case clsTables.eTables.tblUserClientDruckerConfig
+                    _Fields.Add(New clsField(_Table.TableName, "ID_User", "ID_User", GetType(Integer)) With {.AllowNull = False})
+                    _Fields.Add(New clsField(_Table.TableName, "ClientName", "ClientName", GetType(String)) With {.AllowNull = False})
+                    _Fields.Add(New clsField(_Table.TableName, "DruckerConfig", "DruckerConfig", GetType(String)) With {.FieldLength = 0, .AllowNull = True, .ExcludeIndex = True})
+
+                Case clsTables.eTables.tblWeb
+                    AddField_GUID("GUID_Web", False, False, False, False, "", "")
+                    _Fields.Add(New clsField(_Table.TableName, "Bezeichnung", "Bezeichnung", GetType(String)))
+                    _Fields.Add(New clsField(_Table.TableName, "URL", "URL", GetType(String)))
+
+                Case clsTables.eTables.tblWebDateien
+                    AddField_GUID("GUID_Web", False, False, False, False, "", "")
+                    AddField_GUID("GUID_File", False, False, False, False, "", "")
+
+                Case clsTables.eTables.tblWebFilter
+                    AddField_GUID("GUID_Web", False, False, False, False, "", "")
+                    AddField_GUID("GUID_Filter", False, False, False, False, "", "")
+                    _Fields.Add(New clsField(_Table.TableName, "FilterSQL", "FilterSQL", GetType(String)) With {.FieldLength = 0, .AllowNull = True, .ExcludeIndex = True})
+
+                Case clsTables.eTables.tblWebSpeicher
+                    AddField_GUID("GUID_Web", False, False, False, False, "", "")
+                    _Fields.Add(New clsField(_Table.TableName, "ID_Storage", "ID_Storage", GetType(String)) With {.AllowNull = False, .FieldLength = 50})
+
+                Case clsTables.eTables.tblZuordnungen
+                    AddField_GUID("GUID_Zuordnung", False, False, False, False, "", "")
+                    _Fields.Add(New clsField(_Table.TableName, "Bezeichnung", "Bezeichnung", GetType(String)))
+
+                Case clsTables.eTables.tblZuordnungenDaten
+                    AddField_GUID("GUID_Zuordnung", False, False, False, False, "", "")
+                    AddField_GUID("GUID_Daten", False, False, False, False, "", "")
+
+                Case clsTables.eTables.tblZuordnungenOrte
+                    AddField_GUID("GUID_Zuordnung", False, False, False, False, "", "")
+                    AddField_GUID("GUID_Ort", False, False, False, False, "", "")
+
+                Case clsTables.eTables.tblZuordnungenProjekte
+                    AddField_GUID("GUID_Zuordnung", False, False, False, False, "", "")
+                    _Fields.Add(New clsField(_Table.TableName, "ID_Projekt", "ID_Projekt", GetType(Integer)) With {.AllowNull = False})
+
+                Case clsTables.eTables.tblGeometrieExport
+                    AddField_GUID("GUID_Export", False, False, False, False, "", "")
+                    AddField_GUID("GUID_Ort", False, False, False, False, "", "")
+
+                Case clsTables.eTables.tblGeometrieImport
+                    AddField_GUID("GUID_GeometrieImport", False, False, False, False, "", "")
+                    AddField_GUID("GUID_Import", True, False, False, False, "I_GeometrieImp_GUID_Import", "")
+                    _Fields.Add(New clsField(_Table.TableName, "Dateiname", "Dateiname", GetType(String)))
+                    _Fields.Add(New clsField(_Table.TableName, "Datum", "Datum", GetType(DateTime)))
+
+                Case clsTables.eTables.tblGeometrieImportDateien
+                    AddField_GUID("GUID_GeometrieImport", False, False, False, False, "I_GeoImpDateien_GUID_GeoImp", "")
+                    _Fields.Add(New clsField(_Table.TableName, "Dateiname", "Dateiname", GetType(String)) With {.AllowNull = False, .IndexName = "I_GeoImpDateien_Dateiname"})
+
+                Case clsTables.eTables.tblGeometrieImportOrte
+                    AddField_GUID("GUID_GeometrieImport", False, False, False, False, "I_GeoImpOrte_GUID_GeoImp", "")
+                    AddField_GUID("GUID_Ort", False, False, False, False, "I_GeoImpOrte_GUID_Ort", "")
+
+                Case clsTables.eTables.tblLayerAddOnDaten
+                    AddField_GUID("GUID_Layer", False, False, False, False, "", "")
+                    AddField_GUID("GUID_Daten", False, False, False, False, "", "")
+
+                Case clsTables.eTables.tblLayerAddOnProjekte
+                    AddField_GUID("GUID_Layer", False, False, False, False, "", "")
+                    _Fields.Add(New clsField(_Table.TableName, "ID_Projekt", "ID_Projekt", GetType(Integer)) With {.AllowNull = False})
             End Select
 
         End Sub

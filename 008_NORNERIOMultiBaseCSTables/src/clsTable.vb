@@ -82,6 +82,8 @@ Public Class clsTable
     Public Property EditableFields() As String() = {""}
 
     Public Property HasFlagVisible As Boolean = False
+    ''' <summary>All SQL fields of the table are offered in the IntelliSense of the SQL filter editor.</summary>
+    Public Property AllFieldsIntelliSense As Boolean = True
     Public Property HasFlagKategorie As Boolean = False
     Public Property HasFlagDeleted As Boolean = False
 
@@ -1883,6 +1885,410 @@ Public Class clsTable
                 IsReferenzDBTable = True
                 Caption = "Wuchsstelle"
                 CaptionFields.Add("Wuchsstelle")
+            Case clsTables.eTables.tblFilterDaten
+                TableName = "tblFilterDaten"
+                GUIDFieldName = "GUID_Daten"
+                KeyFieldName = "GUID_Daten"
+                KeyFieldDataType = GetType(System.Guid)
+                CanEdit = False
+                EditableFields = {""}
+                CanCheckUnicode = False
+                Caption = "Filtermarkierung (Beobachtungen)"
+                Me.IsDeleteFirst = True
+            Case clsTables.eTables.tblFilterOrte
+                TableName = "tblFilterOrte"
+                GUIDFieldName = "GUID_Ort"
+                KeyFieldName = "GUID_Ort"
+                KeyFieldDataType = GetType(System.Guid)
+                CanEdit = False
+                EditableFields = {""}
+                CanCheckUnicode = False
+                Caption = "Filtermarkierung (Orte)"
+                Me.IsDeleteFirst = True
+            Case clsTables.eTables.tblGruppen
+                TableName = "tblGruppen"
+                GUIDFieldName = "GUID_Gruppe"
+                KeyFieldName = "GUID_Gruppe"
+                KeyFieldDataType = GetType(System.Guid)
+                CanEdit = False
+                EditableFields = {""}
+                CanCheckUnicode = True
+                Caption = "Gruppen"
+            Case clsTables.eTables.tblGruppenDaten
+                TableName = "tblGruppenDaten"
+                GUIDFieldName = ""
+                KeyFieldName = ""
+                KeyFieldDataType = Nothing
+                _PrimaryKeyDefinition = "GUID_Gruppe,GUID_Daten"
+                CanEdit = False
+                EditableFields = {""}
+                CanCheckUnicode = False
+                Caption = "Gruppen (Beobachtungen)"
+                Me.IsDeleteFirst = True
+            Case clsTables.eTables.tblGruppenDokumenteDaten
+                TableName = "tblGruppenDokumenteDaten"
+                GUIDFieldName = ""
+                KeyFieldName = ""
+                KeyFieldDataType = Nothing
+                _PrimaryKeyDefinition = "GUID_Gruppe,GUID_Daten,GUID_File"
+                CanEdit = False
+                EditableFields = {""}
+                CanCheckUnicode = False
+                Caption = "Gruppen (Dokumente)"
+                Me.IsDeleteFirst = True
+            Case clsTables.eTables.tblGruppenDokumenteFormulareDaten
+                TableName = "tblGruppenDokumenteFormulareDaten"
+                GUIDFieldName = ""
+                KeyFieldName = ""
+                KeyFieldDataType = Nothing
+                _PrimaryKeyDefinition = "GUID_Gruppe,GUID_Daten,GUID_File"
+                CanEdit = False
+                EditableFields = {""}
+                CanCheckUnicode = False
+                Caption = "Gruppen (Formulare)"
+                Me.IsDeleteFirst = True
+            Case clsTables.eTables.tblGruppenDokumenteTextbausteineDaten
+                TableName = "tblGruppenDokumenteTextbausteineDaten"
+                GUIDFieldName = ""
+                KeyFieldName = ""
+                KeyFieldDataType = Nothing
+                _PrimaryKeyDefinition = "GUID_Gruppe,GUID_Daten,GUID_Textbaustein"
+                CanEdit = False
+                EditableFields = {""}
+                CanCheckUnicode = False
+                Caption = "Gruppen (Textbausteine)"
+                Me.IsDeleteFirst = True
+            Case clsTables.eTables.tblGruppenOrte
+                TableName = "tblGruppenOrte"
+                GUIDFieldName = ""
+                KeyFieldName = ""
+                KeyFieldDataType = Nothing
+                _PrimaryKeyDefinition = "GUID_Gruppe,GUID_Ort"
+                CanEdit = False
+                EditableFields = {""}
+                CanCheckUnicode = False
+                Caption = "Gruppen (Orte)"
+                Me.IsDeleteFirst = True
+            Case clsTables.eTables.tblGruppenProjekte
+                TableName = "tblGruppenProjekte"
+                GUIDFieldName = ""
+                KeyFieldName = ""
+                KeyFieldDataType = Nothing
+                _PrimaryKeyDefinition = "GUID_Gruppe,ID_Projekt"
+                CanEdit = False
+                EditableFields = {""}
+                CanCheckUnicode = False
+                Caption = "Gruppen (Projekte)"
+                Me.IsDeleteFirst = True
+            Case clsTables.eTables.tblLayerDaten
+                TableName = "tblLayerDaten"
+                GUIDFieldName = ""
+                KeyFieldName = ""
+                KeyFieldDataType = Nothing
+                _PrimaryKeyDefinition = "GUID_Layer,GUID_Daten"
+                CanEdit = False
+                EditableFields = {""}
+                CanCheckUnicode = False
+                Caption = "Layer (Beobachtungen)"
+                Me.IsDeleteFirst = True
+            Case clsTables.eTables.tblLayerKategorien
+                TableName = "tblLayerKategorien"
+                GUIDFieldName = "GUID_Layer"
+                KeyFieldName = "GUID_Layer"
+                KeyFieldDataType = GetType(System.Guid)
+                CanEdit = False
+                EditableFields = {""}
+                CanCheckUnicode = True
+                Caption = "Layer-Kategorien"
+            Case clsTables.eTables.tblLayerOrte
+                TableName = "tblLayerOrte"
+                GUIDFieldName = ""
+                KeyFieldName = ""
+                KeyFieldDataType = Nothing
+                _PrimaryKeyDefinition = "GUID_Layer,GUID_Ort"
+                CanEdit = False
+                EditableFields = {""}
+                CanCheckUnicode = False
+                Caption = "Layer (Orte)"
+                Me.IsDeleteFirst = True
+            Case clsTables.eTables.tblLayerProjekte
+                TableName = "tblLayerProjekte"
+                GUIDFieldName = ""
+                KeyFieldName = ""
+                KeyFieldDataType = Nothing
+                _PrimaryKeyDefinition = "GUID_Layer,ID_Projekt"
+                CanEdit = False
+                EditableFields = {""}
+                CanCheckUnicode = False
+                Caption = "Layer (Projekte)"
+                Me.IsDeleteFirst = True
+            Case clsTables.eTables.tblOptionen
+                TableName = "tblOptionen"
+                GUIDFieldName = "GUID_Option"
+                KeyFieldName = "GUID_Option"
+                KeyFieldDataType = GetType(System.Guid)
+                CanEdit = False
+                EditableFields = {""}
+                CanCheckUnicode = True
+                Caption = "Optionen"
+            Case clsTables.eTables.tblRegister
+                TableName = "tblRegister"
+                GUIDFieldName = "GUID_Register"
+                KeyFieldName = "GUID_Register"
+                KeyFieldDataType = GetType(System.Guid)
+                CanEdit = False
+                EditableFields = {""}
+                CanCheckUnicode = True
+                Caption = "Register"
+            Case clsTables.eTables.tblStichwoerter
+                TableName = "tblStichwoerter"
+                GUIDFieldName = "GUID_Stichwort"
+                KeyFieldName = "GUID_Stichwort"
+                KeyFieldDataType = GetType(System.Guid)
+                CanEdit = False
+                EditableFields = {""}
+                CanCheckUnicode = True
+                Caption = "Stichwörter"
+            Case clsTables.eTables.tblStichwoerterDaten
+                TableName = "tblStichwoerterDaten"
+                GUIDFieldName = ""
+                KeyFieldName = ""
+                KeyFieldDataType = Nothing
+                _PrimaryKeyDefinition = "GUID_Stichwort,GUID_Daten"
+                CanEdit = False
+                EditableFields = {""}
+                CanCheckUnicode = False
+                Caption = "Stichwörter (Beobachtungen)"
+                Me.IsDeleteFirst = True
+            Case clsTables.eTables.tblStichwoerterOrte
+                TableName = "tblStichwoerterOrte"
+                GUIDFieldName = ""
+                KeyFieldName = ""
+                KeyFieldDataType = Nothing
+                _PrimaryKeyDefinition = "GUID_Stichwort,GUID_Ort"
+                CanEdit = False
+                EditableFields = {""}
+                CanCheckUnicode = False
+                Caption = "Stichwörter (Orte)"
+                Me.IsDeleteFirst = True
+            Case clsTables.eTables.tblStichwoerterProjekte
+                TableName = "tblStichwoerterProjekte"
+                GUIDFieldName = ""
+                KeyFieldName = ""
+                KeyFieldDataType = Nothing
+                _PrimaryKeyDefinition = "GUID_Stichwort,ID_Projekt"
+                CanEdit = False
+                EditableFields = {""}
+                CanCheckUnicode = False
+                Caption = "Stichwörter (Projekte)"
+                Me.IsDeleteFirst = True
+            Case clsTables.eTables.tblTablesVisibility
+                TableName = "tblTablesVisibility"
+                GUIDFieldName = ""
+                KeyFieldName = ""
+                KeyFieldDataType = Nothing
+                _PrimaryKeyDefinition = "ID_User,TableName"
+                CanEdit = False
+                EditableFields = {""}
+                CanCheckUnicode = True
+                Caption = "Sichtbarkeit der Tabellen"
+            Case clsTables.eTables.tblTags
+                TableName = "tblTags"
+                GUIDFieldName = "GUID_Tag"
+                KeyFieldName = "GUID_Tag"
+                KeyFieldDataType = GetType(System.Guid)
+                CanEdit = False
+                EditableFields = {""}
+                CanCheckUnicode = True
+                Caption = "Tags"
+            Case clsTables.eTables.tblTempDaten
+                TableName = "tblTempDaten"
+                GUIDFieldName = "GUID_Daten"
+                KeyFieldName = "GUID_Daten"
+                KeyFieldDataType = GetType(System.Guid)
+                CanEdit = False
+                EditableFields = {""}
+                CanCheckUnicode = False
+                Caption = "Temporäre Beobachtungen"
+                Me.IsDeleteFirst = True
+            Case clsTables.eTables.tblTempOrte
+                TableName = "tblTempOrte"
+                GUIDFieldName = "GUID_Ort"
+                KeyFieldName = "GUID_Ort"
+                KeyFieldDataType = GetType(System.Guid)
+                CanEdit = False
+                EditableFields = {""}
+                CanCheckUnicode = False
+                Caption = "Temporäre Orte"
+                Me.IsDeleteFirst = True
+            Case clsTables.eTables.tblTempProjekte
+                TableName = "tblTempProjekte"
+                GUIDFieldName = ""
+                KeyFieldName = "ID_Projekt"
+                KeyFieldDataType = GetType(Int32)
+                CanEdit = False
+                EditableFields = {""}
+                CanCheckUnicode = False
+                Caption = "Temporäre Projekte"
+                Me.IsDeleteFirst = True
+            Case clsTables.eTables.tblUserClientDruckerConfig
+                TableName = "tblUserClientDruckerConfig"
+                GUIDFieldName = ""
+                KeyFieldName = ""
+                KeyFieldDataType = Nothing
+                _PrimaryKeyDefinition = "ID_User,ClientName"
+                CanEdit = False
+                EditableFields = {""}
+                CanCheckUnicode = True
+                Caption = "Druckereinstellungen"
+            Case clsTables.eTables.tblWeb
+                TableName = "tblWeb"
+                GUIDFieldName = "GUID_Web"
+                KeyFieldName = "GUID_Web"
+                KeyFieldDataType = GetType(System.Guid)
+                CanEdit = False
+                EditableFields = {""}
+                CanCheckUnicode = True
+                Caption = "Web"
+            Case clsTables.eTables.tblWebDateien
+                TableName = "tblWebDateien"
+                GUIDFieldName = ""
+                KeyFieldName = ""
+                KeyFieldDataType = Nothing
+                _PrimaryKeyDefinition = "GUID_Web,GUID_File"
+                CanEdit = False
+                EditableFields = {""}
+                CanCheckUnicode = False
+                Caption = "Web (Dateien)"
+                Me.IsDeleteFirst = True
+            Case clsTables.eTables.tblWebFilter
+                TableName = "tblWebFilter"
+                GUIDFieldName = ""
+                KeyFieldName = ""
+                KeyFieldDataType = Nothing
+                _PrimaryKeyDefinition = "GUID_Web,GUID_Filter"
+                CanEdit = False
+                EditableFields = {""}
+                CanCheckUnicode = True
+                Caption = "Web (Filter)"
+                Me.IsDeleteFirst = True
+            Case clsTables.eTables.tblWebSpeicher
+                TableName = "tblWebSpeicher"
+                GUIDFieldName = ""
+                KeyFieldName = ""
+                KeyFieldDataType = Nothing
+                _PrimaryKeyDefinition = "GUID_Web,ID_Storage"
+                CanEdit = False
+                EditableFields = {""}
+                CanCheckUnicode = True
+                Caption = "Web (Online-Speicher)"
+                Me.IsDeleteFirst = True
+            Case clsTables.eTables.tblZuordnungen
+                TableName = "tblZuordnungen"
+                GUIDFieldName = "GUID_Zuordnung"
+                KeyFieldName = "GUID_Zuordnung"
+                KeyFieldDataType = GetType(System.Guid)
+                CanEdit = False
+                EditableFields = {""}
+                CanCheckUnicode = True
+                Caption = "Zuordnungen"
+            Case clsTables.eTables.tblZuordnungenDaten
+                TableName = "tblZuordnungenDaten"
+                GUIDFieldName = ""
+                KeyFieldName = ""
+                KeyFieldDataType = Nothing
+                _PrimaryKeyDefinition = "GUID_Zuordnung,GUID_Daten"
+                CanEdit = False
+                EditableFields = {""}
+                CanCheckUnicode = False
+                Caption = "Zuordnungen (Beobachtungen)"
+                Me.IsDeleteFirst = True
+            Case clsTables.eTables.tblZuordnungenOrte
+                TableName = "tblZuordnungenOrte"
+                GUIDFieldName = ""
+                KeyFieldName = ""
+                KeyFieldDataType = Nothing
+                _PrimaryKeyDefinition = "GUID_Zuordnung,GUID_Ort"
+                CanEdit = False
+                EditableFields = {""}
+                CanCheckUnicode = False
+                Caption = "Zuordnungen (Orte)"
+                Me.IsDeleteFirst = True
+            Case clsTables.eTables.tblZuordnungenProjekte
+                TableName = "tblZuordnungenProjekte"
+                GUIDFieldName = ""
+                KeyFieldName = ""
+                KeyFieldDataType = Nothing
+                _PrimaryKeyDefinition = "GUID_Zuordnung,ID_Projekt"
+                CanEdit = False
+                EditableFields = {""}
+                CanCheckUnicode = False
+                Caption = "Zuordnungen (Projekte)"
+                Me.IsDeleteFirst = True
+            Case clsTables.eTables.tblGeometrieExport
+                TableName = "tblGeometrieExport"
+                GUIDFieldName = ""
+                KeyFieldName = ""
+                KeyFieldDataType = Nothing
+                _PrimaryKeyDefinition = "GUID_Export,GUID_Ort"
+                CanEdit = False
+                EditableFields = {""}
+                CanCheckUnicode = False
+                Caption = "Orte (Export)"
+                Me.IsDeleteFirst = True
+            Case clsTables.eTables.tblGeometrieImport
+                TableName = "tblGeometrieImport"
+                GUIDFieldName = "GUID_GeometrieImport"
+                KeyFieldName = "GUID_GeometrieImport"
+                KeyFieldDataType = GetType(System.Guid)
+                CanEdit = False
+                EditableFields = {""}
+                CanCheckUnicode = True
+                Caption = "Orte (Import)"
+            Case clsTables.eTables.tblGeometrieImportDateien
+                TableName = "tblGeometrieImportDateien"
+                GUIDFieldName = ""
+                KeyFieldName = ""
+                KeyFieldDataType = Nothing
+                _PrimaryKeyDefinition = "GUID_GeometrieImport,Dateiname"
+                CanEdit = False
+                EditableFields = {""}
+                CanCheckUnicode = True
+                Caption = "Orte (Importdateien)"
+                Me.IsDeleteFirst = True
+            Case clsTables.eTables.tblGeometrieImportOrte
+                TableName = "tblGeometrieImportOrte"
+                GUIDFieldName = ""
+                KeyFieldName = ""
+                KeyFieldDataType = Nothing
+                _PrimaryKeyDefinition = "GUID_GeometrieImport,GUID_Ort"
+                CanEdit = False
+                EditableFields = {""}
+                CanCheckUnicode = False
+                Caption = "Orte (Import-Orte)"
+                Me.IsDeleteFirst = True
+            Case clsTables.eTables.tblLayerAddOnDaten
+                TableName = "tblLayerAddOnDaten"
+                GUIDFieldName = ""
+                KeyFieldName = ""
+                KeyFieldDataType = Nothing
+                _PrimaryKeyDefinition = "GUID_Layer,GUID_Daten"
+                CanEdit = False
+                EditableFields = {""}
+                CanCheckUnicode = False
+                Caption = "Layer-Erweiterungen (Beobachtungen)"
+                Me.IsDeleteFirst = True
+            Case clsTables.eTables.tblLayerAddOnProjekte
+                TableName = "tblLayerAddOnProjekte"
+                GUIDFieldName = ""
+                KeyFieldName = ""
+                KeyFieldDataType = Nothing
+                _PrimaryKeyDefinition = "GUID_Layer,ID_Projekt"
+                CanEdit = False
+                EditableFields = {""}
+                CanCheckUnicode = False
+                Caption = "Layer-Erweiterungen (Projekte)"
+                Me.IsDeleteFirst = True
         End Select
 
         ' This is the first access to Fields, so the clsFields instance is built with Me only

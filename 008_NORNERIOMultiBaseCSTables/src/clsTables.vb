@@ -215,6 +215,48 @@ Partial Public Class clsTables
         tblArtenRLStand = 149
 
 
+        ' Tables the online storage load leaves out (002 clsDataBaseDataset.LoadStorage); above 149, so the
+        ' positions of the members before stay unchanged.
+        tblFilterDaten = 150
+        tblFilterOrte = 151
+        tblGruppen = 152
+        tblGruppenDaten = 153
+        tblGruppenDokumenteDaten = 154
+        tblGruppenDokumenteFormulareDaten = 155
+        tblGruppenDokumenteTextbausteineDaten = 156
+        tblGruppenOrte = 157
+        tblGruppenProjekte = 158
+        tblLayerDaten = 159
+        tblLayerKategorien = 160
+        tblLayerOrte = 161
+        tblLayerProjekte = 162
+        tblOptionen = 163
+        tblRegister = 164
+        tblStichwoerter = 165
+        tblStichwoerterDaten = 166
+        tblStichwoerterOrte = 167
+        tblStichwoerterProjekte = 168
+        tblTablesVisibility = 169
+        tblTags = 170
+        tblTempDaten = 171
+        tblTempOrte = 172
+        tblTempProjekte = 173
+        tblUserClientDruckerConfig = 174
+        tblWeb = 175
+        tblWebDateien = 176
+        tblWebFilter = 177
+        tblWebSpeicher = 178
+        tblZuordnungen = 179
+        tblZuordnungenDaten = 180
+        tblZuordnungenOrte = 181
+        tblZuordnungenProjekte = 182
+        tblGeometrieExport = 183
+        tblGeometrieImport = 184
+        tblGeometrieImportDateien = 185
+        tblGeometrieImportOrte = 186
+        tblLayerAddOnDaten = 187
+        tblLayerAddOnProjekte = 188
+
     End Enum
 
 End Class

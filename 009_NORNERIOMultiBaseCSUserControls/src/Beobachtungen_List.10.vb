@@ -42,7 +42,7 @@ Partial Public Class Beobachtungen_List
         ' Userrechte prüfen
         oUser = Me.Application.User
         ' Without the right the method returns silently, with no message.
-        If Not oUser.HasRights(clsEnums.eUserRights.Duplikatserkennung, "", "") Then
+        If Not oUser.HasRights(clsEnums.eUserRights.eEdit, "", "") Then
             Exit Sub
         End If
 
@@ -191,7 +191,7 @@ Partial Public Class Beobachtungen_List
         Dim sList_Daten As String
 
         ' The text returned by HasRights is shown when given; otherwise a fallback text is used.
-        If Me.Application.User.HasRights(clsEnums.eUserRights.Edit, "", sMessage) = False Then
+        If Me.Application.User.HasRights(clsEnums.eUserRights.eEdit, "", sMessage) = False Then
             If sMessage.Trim = "" Then sMessage = "Sie besitzen keine Berechtigung für diese Aktion."
             Windows.Forms.MessageBox.Show(sMessage, Me.Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
@@ -204,7 +204,7 @@ Partial Public Class Beobachtungen_List
             _App.Database.Execute("UPDATE tblDaten SET Date_Service_Upload = NULL WHERE Flag_Service=1 AND GUID_Daten IN (" & sList_Daten & ") AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)")
         Next
 
-        RefreshList(False, clsEnums.eGridGroupingEventType.UpdateAllRows, False)
+        RefreshList(False, , False)
 
     End Sub
 
@@ -230,7 +230,7 @@ Partial Public Class Beobachtungen_List
             _App.Database.Execute("UPDATE tblDaten SET Flag_DownloadQuery = " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & " WHERE Flag_Service=1 AND GUID_Daten IN (" & sList_Daten & ") AND NOT GUID_Daten IN (SELECT GUID_Item FROM tblLockStatus WHERE ID_Entity=1 AND ID_Locktype>0)")
         Next
 
-        RefreshList(False, clsEnums.eGridGroupingEventType.UpdateAllRows, False)
+        RefreshList(False, , False)
 
     End Sub
 
@@ -240,9 +240,9 @@ Partial Public Class Beobachtungen_List
     Private Sub AddLiteraturMapping(ByVal GUIDs_Daten As List(Of String))
         Dim sMessage As String = ""
         Dim oTmpDS As DataSet
-        Dim oSelectValuesFrm As New NORNERIO.Standard.Components.Forms.frmListSearch("", "")
+        Dim oSelectValuesFrm As New NORNERIO.Standard.Components.Forms.DevEx.frmListSearch("", "")
 
-        If Me.Application.User.HasRights(clsEnums.eUserRights.Edit, "", sMessage) = False Then
+        If Me.Application.User.HasRights(clsEnums.eUserRights.eEdit, "", sMessage) = False Then
             If sMessage.Trim = "" Then sMessage = "Sie besitzen keine Berechtigung für diese Aktion."
             Windows.Forms.MessageBox.Show(sMessage, Me.Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
@@ -296,7 +296,7 @@ Partial Public Class Beobachtungen_List
 
             ' Blank values are skipped; each other value is saved for every record in GUIDs_Daten.
             If Element.ToString.Trim = "" Then Continue For
-            oBeo.SaveData(clsEnums.eEditDataField.Literaturquelle_Mapping, NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(Element.ToString()))
+            oBeo.SaveData(clsEnums.eEditDataField.LiteraturMapping, NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(Element.ToString()))
 
         Next
 
@@ -339,7 +339,7 @@ Partial Public Class Beobachtungen_List
         Dim iAnzahl As Integer = 0
         Dim sMessage As String = ""
 
-        If Me.Application.User.HasRights(clsEnums.eUserRights.Edit, "", sMessage) = False Then
+        If Me.Application.User.HasRights(clsEnums.eUserRights.eEdit, "", sMessage) = False Then
             If sMessage.Trim = "" Then sMessage = "Sie besitzen keine Berechtigung für diese Aktion."
             Windows.Forms.MessageBox.Show(sMessage, Me.Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
@@ -421,7 +421,7 @@ Partial Public Class Beobachtungen_List
         If (CanShowFilterBar = True) And (IsShowFilterBar = False) Then
             ' The two messages differ only in whether the list is cut off relative to all records
             ' or to the current filter.
-            If (FilterModus = clsBeobachtungenList.eFilterModus.All) Then
+            If (FilterModus = clsBeobachtungenList.eFilterModus.KeinFilter) Then
                 HeaderText = "Filterzeile nicht aktiv, da nicht alle Beobachtungen in der Liste angezeigt werden."
                 Me.HeaderHeight = 26
                 Me.HeaderBackColor = System.Drawing.Color.LightGoldenrodYellow
@@ -449,7 +449,7 @@ Partial Public Class Beobachtungen_List
         Dim oFile As clsFile
         Dim sMessage As String = ""
 
-        If Me.Application.User.HasRights(clsEnums.eUserRights.Edit, "", sMessage) = False Then
+        If Me.Application.User.HasRights(clsEnums.eUserRights.eEdit, "", sMessage) = False Then
             If sMessage.Trim = "" Then sMessage = "Sie besitzen keine Berechtigung für diese Aktion."
             Windows.Forms.MessageBox.Show(sMessage, Me.Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
@@ -481,7 +481,7 @@ Partial Public Class Beobachtungen_List
         Dim sMessage As String = ""
         Dim oFileInfo As System.IO.FileInfo
 
-        If Me.Application.User.HasRights(clsEnums.eUserRights.BeobachtungListExport, "", sMessage) = False Then
+        If Me.Application.User.HasRights(clsEnums.eUserRights.eExportData, "", sMessage) = False Then
             If sMessage.Trim = "" Then sMessage = "Sie besitzen keine Berechtigung für diese Aktion."
             Windows.Forms.MessageBox.Show(sMessage, Me.Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub

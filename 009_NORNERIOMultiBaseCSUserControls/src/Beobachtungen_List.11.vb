@@ -79,7 +79,7 @@ Partial Public Class Beobachtungen_List
 			' distance is the radius in meters entered above.
 			_App.NetObjects.GISFunctions.BufferGeometry(oGeom, 4326, iBuffer)
 			If oGeom Is Nothing Then Continue For
-			oDaten.AddGeometry(oGeom)
+			oDaten.AddGeometry(oGeom, 4326)
 		Next
 
 		oDaten.Filter_Database()
@@ -176,7 +176,7 @@ Partial Public Class Beobachtungen_List
 		sTmp = ""
 		' Export needs the Export_Daten right; an empty reason from HasRights is replaced by a
 		' general message.
-		If Me.Application.User.HasRights(clsEnums.eUserRights.Export_Daten, , sTmp) = False Then
+		If Me.Application.User.HasRights(clsEnums.eUserRights.eExportData, , sTmp) = False Then
 			If sTmp.Trim = "" Then sTmp = "Sie besitzen keine Berechtigung für diese Aktion."
 			MessageBox.Show(sTmp, Me.Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 			Exit Sub
@@ -288,7 +288,7 @@ Partial Public Class Beobachtungen_List
 	End Function
 #Region " Liste anzeigen "
 	Public Sub ShowContextMenu(ByVal X As Integer, Y As Integer)
-		_ContextMenu.Show(New Point(X, Y))
+		_ContextMenu.Show(New System.Drawing.Point(X, Y))
 	End Sub
 #End Region
 
@@ -310,7 +310,7 @@ Partial Public Class Beobachtungen_List
 		If GridGroupingControl.Table.SelectedRecords.Count = 0 Then Exit Sub
 		If GridGroupingControl.TableDescriptor.Columns.Contains("GUID_Daten") = False Then Exit Sub
 
-		If Me.Application.User.HasRights(clsEnums.eUserRights.Bearbeiten_Kopf_Daten, , sTmp) = False Then
+		If Me.Application.User.HasRights(clsEnums.eUserRights.eEdit, , sTmp) = False Then
 			If sTmp.Trim = "" Then sTmp = "Sie besitzen keine Berechtigung für diese Aktion."
 			MessageBox.Show(sTmp, Me.Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 			Exit Sub
@@ -369,7 +369,7 @@ Partial Public Class Beobachtungen_List
 			End If
 
 			oData.SetNewRingnummer(oRingnummer, True, , True)
-			oData.UpdateKorrekturData()
+			oData.UpdateKorrekturData(False)
 			sRingNummern.Add(oRingnummer.RingnummerText(False, False))
 
 			If Not oFrm Is Nothing Then
@@ -412,7 +412,7 @@ Partial Public Class Beobachtungen_List
 		If GridGroupingControl.Table.SelectedRecords.Count = 0 Then Exit Sub
 		If GridGroupingControl.TableDescriptor.Columns.Contains("GUID_Daten") = False Then Exit Sub
 
-		If Me.Application.User.HasRights(clsEnums.eUserRights.Bearbeiten_Kopf_Daten, , sTmp) = False Then
+		If Me.Application.User.HasRights(clsEnums.eUserRights.eEdit, , sTmp) = False Then
 			If sTmp.Trim = "" Then sTmp = "Sie besitzen keine Berechtigung für diese Aktion."
 			MessageBox.Show(sTmp, Me.Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 			Exit Sub
@@ -497,7 +497,7 @@ Partial Public Class Beobachtungen_List
 		If GridGroupingControl.Table.SelectedRecords.Count = 0 Then Exit Sub
 		If GridGroupingControl.TableDescriptor.Columns.Contains("GUID_Daten") = False Then Exit Sub
 
-		If Me.Application.User.HasRights(clsEnums.eUserRights.Löschen_Kopf_Daten, , sTmp) = False Then
+		If Me.Application.User.HasRights(clsEnums.eUserRights.eDelete, , sTmp) = False Then
 			If sTmp.Trim = "" Then sTmp = "Sie besitzen keine Berechtigung für diese Aktion."
 			MessageBox.Show(sTmp, Me.Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 			Exit Sub
@@ -539,7 +539,7 @@ Partial Public Class Beobachtungen_List
 	Public Sub DeleteSelected()
 		' Only the trash view deletes permanently from this control; in other modes deletion is
 		' left to the DeleteItems handler.
-		If FilterModus = clsBeobachtungenList.eFilterModus.Trash Then
+		If FilterModus = clsBeobachtungenList.eFilterModus.Papierkorb Then
 			PapierkorbDeleteSelectedInt()
 		Else
 			RaiseEvent DeleteItems()

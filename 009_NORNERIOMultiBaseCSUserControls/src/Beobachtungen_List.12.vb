@@ -114,7 +114,7 @@ Partial Public Class Beobachtungen_List
     End Function
 
     Public Sub ClearFilter()
-        Beobachtungen.SetFilter(clsBeobachtungenList.eFilterModus.Unknown, "", False, "", "")
+        Beobachtungen.SetFilter(clsBeobachtungenList.eFilterModus.KeinFilter, "", False, "", "")
         RefreshList()
     End Sub
 
@@ -226,7 +226,7 @@ Partial Public Class Beobachtungen_List
 
                     With GridGroupingControl
                         Select Case FilterModus
-                            Case clsBeobachtungenList.eFilterModus.Duplikat_Anzeigen
+                            Case clsBeobachtungenList.eFilterModus.Duplikate
 
                                 ' Refreshes repeat, so the grouping column is added only if it is
                                 ' missing.

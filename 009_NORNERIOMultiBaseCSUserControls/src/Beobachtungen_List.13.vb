@@ -34,7 +34,7 @@ Partial Public Class Beobachtungen_List
             ' The filter assistant is offered only with the full syntax help. Simple mode
             ' shows fixed example snippets instead.
             If Not IsUseSimpleSyntaxHelp Then
-                .SyntaxItems.AddItem("Filter-Assistent", clsFilterFields.eFilterType.frmFilterAssi, True)
+                .SyntaxItems.AddItem("Filter-Assistent", clsFilterFields.eFilterType.Beobachtungen_Query_Builder, True)
             End If
 
             .SyntaxItems.AddSeparator()
@@ -46,18 +46,18 @@ Partial Public Class Beobachtungen_List
             ' The Exchange edition gets none of the field-picker dialog entries.
             If _App.Version.AppEdition <> eAppEdition.Exchange Then
                 If Not IsUseSimpleSyntaxHelp Then
-                    .SyntaxItems.AddItem("Nach Artdaten", clsFilterFields.eFilterType.frmTaxa, True)
-                    .SyntaxItems.AddItem("Nach Artensteckbrief (Memo)", clsFilterFields.eFilterType.frmTaxaMemo, True)
-                    .SyntaxItems.AddItem("Nach Artensteckbrief", clsFilterFields.eFilterType.frmTaxaText, True)
-                    .SyntaxItems.AddItem("Nach Aufnahmedaten", clsFilterFields.eFilterType.frmAufnahme, True)
-                    .SyntaxItems.AddItem("Nach Aufnahmedetails", clsFilterFields.eFilterType.frmAufnahmeDetails, True)
-                    .SyntaxItems.AddItem("Nach Monitoringdaten", clsFilterFields.eFilterType.frmBeo_Zusatz, True)
-                    .SyntaxItems.AddItem("Nach Ortsdaten", clsFilterFields.eFilterType.frmOrt, True)
-                    .SyntaxItems.AddItem("Nach Ortsdetails", clsFilterFields.eFilterType.frmOrtDetails, True)
-                    .SyntaxItems.AddItem("Nach Ortstyp", clsFilterFields.eFilterType.frmOrtsTyp, True)
-                    .SyntaxItems.AddItem("Nach Phänogramm", clsFilterFields.eFilterType.frmPhänogramm, True)
-                    .SyntaxItems.AddItem("Nach weiteren Anzahlfeldern", clsFilterFields.eFilterType.frmWeitereAnzahlfelder, True)
-                    .SyntaxItems.AddItem("Nach Zusatzfeldern", clsFilterFields.eFilterType.frmAdditionalFields, True)
+                    .SyntaxItems.AddItem("Nach Artdaten", clsFilterFields.eFilterType.Arten_Standard, True)
+                    .SyntaxItems.AddItem("Nach Artensteckbrief (Memo)", clsFilterFields.eFilterType.Arten_Steckbrief_Memos, True)
+                    .SyntaxItems.AddItem("Nach Artensteckbrief", clsFilterFields.eFilterType.Arten_Steckbrief, True)
+                    .SyntaxItems.AddItem("Nach Aufnahmedaten", clsFilterFields.eFilterType.Aufnahme_Standard, True)
+                    .SyntaxItems.AddItem("Nach Aufnahmedetails", clsFilterFields.eFilterType.Aufnahme_Details, True)
+                    .SyntaxItems.AddItem("Nach Monitoringdaten", clsFilterFields.eFilterType.Beobachtungen_Monitoring_Daten, True)
+                    .SyntaxItems.AddItem("Nach Ortsdaten", clsFilterFields.eFilterType.Orte_Standard, True)
+                    .SyntaxItems.AddItem("Nach Ortsdetails", clsFilterFields.eFilterType.Orte_Details, True)
+                    .SyntaxItems.AddItem("Nach Ortstyp", clsFilterFields.eFilterType.Orte_Ortstypen, True)
+                    .SyntaxItems.AddItem("Nach Phänogramm", clsFilterFields.eFilterType.Arten_Phänogramm, True)
+                    .SyntaxItems.AddItem("Nach weiteren Anzahlfeldern", clsFilterFields.eFilterType.Beobachtungen_Anzahlen, True)
+                    .SyntaxItems.AddItem("Nach Zusatzfeldern", clsFilterFields.eFilterType.Beobachtungen_Details, True)
                     .SyntaxItems.AddSeparator()
                 End If
             End If
@@ -81,7 +81,7 @@ Partial Public Class Beobachtungen_List
                 ' the example value are wrapped in UPPER to make the example match regardless
                 ' of case. The other engines get a plain LIKE.
                 Select Case _App.Database.DBMS
-                    Case eDBMS.eOracle, eDBMS.Firebird
+                    Case eDBMS.eOracle, eDBMS.Firebird2_1_ODBC
                         .SyntaxItems.AddItem("Art_Deutsch", "UPPER(Art_Deutsch) LIKE UPPER('Biber')", True)
                         .SyntaxItems.AddItem("Art_Wissenschaftlich", "UPPER(Art_Wissenschaftlich) LIKE UPPER('Castor fiber')", True)
                         .SyntaxItems.AddItem("Art_Wissenschaftlich (gültig)", "UPPER(TabArtenParent.Art_wissenschaftlich) LIKE UPPER('Castor fiber')", True)
@@ -123,7 +123,7 @@ Partial Public Class Beobachtungen_List
                     ' differ: UPPER on both sides for Oracle and Firebird, plain LIKE
                     ' elsewhere.
                     Select Case _App.Database.DBMS
-                        Case eDBMS.eOracle, eDBMS.Firebird
+                        Case eDBMS.eOracle, eDBMS.Firebird2_1_ODBC
                             .SyntaxItems.AddItem("Aktenzeichen", "UPPER(tblDatenZusatz.Aktenzeichen) LIKE UPPER('B 132')", True)
                             .SyntaxItems.AddItem("Alter", "tblDaten.ID_Alter IN (SELECT ID_Alter FROM tblAlter WHERE UPPER(Altersdefinition) LIKE UPPER('adultus'))", True)
                             .SyntaxItems.AddItem("Benachrichtigt", "tblDatenZusatz.Flag_Benachrichtigt = 1", True)
@@ -188,7 +188,7 @@ Partial Public Class Beobachtungen_List
     Private Sub _ColSelection_ApplyButtonClick() Handles _ColSelection.ApplyButtonClick
 
         Dim Columns As New Text.StringBuilder
-        Dim lst As List(Of String) = _ColSelection.ColumnNames(False)
+        Dim lst As List(Of String) = _ColSelection.CheckedItems(False)
 
         For Each Column As String In lst
             ' An empty builder means this is the first name, so no separator is written before

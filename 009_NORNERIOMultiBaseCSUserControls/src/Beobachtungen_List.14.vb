@@ -71,7 +71,7 @@ Partial Public Class Beobachtungen_List
                 If theRows Is Nothing Then Exit Sub
                 ' Rows of kind Record keep the grid's default text. Only other kinds of record row
                 ' are formatted below.
-                If theRows.Kind = DisplayElementKind.Record Then Exit Sub ' bei "InnerMerge"
+                If theRows.Kind = Syncfusion.Grouping.DisplayElementKind.Record Then Exit Sub ' bei "InnerMerge"
                 If Ident.Column IsNot Nothing Then
                     ' Without a column the name stays empty and no case below matches.
                     strFntColName = Ident.Column.Name.Trim.ToLower

@@ -77,7 +77,7 @@ Partial Public Class Beobachtungen_List
                 CType(e.Style, GridStyleInfo).CellValue = _App.NetObjects.Functions.Flugstrecke_Text(CType(e.Style, GridStyleInfo).CellValue.ToString)
 
             Case "Lesezeichen"
-                CType(e.Style, GridStyleInfo).CellValue = _App.User.UserSettings.BookmarkContains(clsEnums.eBookmarkEntity.etbl_Beobachtungen, NZ(Record.Item("GUID_Daten"), "").ToString)
+                CType(e.Style, GridStyleInfo).CellValue = _App.User.UserSettings.BookmarkContains(clsEnums.eBookmarkEntity.Beobachtungen, NZ(Record.Item("GUID_Daten"), "").ToString)
         End Select
 
 
@@ -194,7 +194,7 @@ Partial Public Class Beobachtungen_List
         ' In recycle-bin mode the listener gets a close action along with the caption. Every other
         ' mode reports a plain list.
         Select Case _Beobachtungen.FilterModus
-            Case clsBeobachtungenList.eFilterModus.eFiltermodus_Papierkorb
+            Case clsBeobachtungenList.eFilterModus.Papierkorb
                 RaiseEvent ListLoaded("Papierkorb", "ClosePapierkorb")
             Case Else
                 RaiseEvent ListLoaded("Liste", "")
@@ -301,7 +301,7 @@ Partial Public Class Beobachtungen_List
     Public Sub ResetFilter()
         ' The filter is set back to standard mode first, then the list is reset, then it is
         ' reloaded.
-        Beobachtungen.SetFilter(clsBeobachtungenList.eFilterModus.eFiltermodus_Standard, "", False, "", "")
+        Beobachtungen.SetFilter(clsBeobachtungenList.eFilterModus.KeinFilter, "", False, "", "")
         Beobachtungen.Reset()
         RefreshList(False, 5, False)
     End Sub
@@ -338,7 +338,7 @@ Partial Public Class Beobachtungen_List
 
             ' The corrected text is applied as the filter. tmpFilterText passes on the text the
             ' user typed.
-            Me.SetFilter(clsBeobachtungenList.eFilterModus.eFiltermodus_Privat, sFilterText, "", tmpFilterText, False)
+            Me.SetFilter(clsBeobachtungenList.eFilterModus.BenutzerSQL, sFilterText, "", tmpFilterText, False)
 
             ' The filter is already applied when this warning appears. The session flag limits it
             ' to once per session.

@@ -32,7 +32,7 @@ Partial Public Class Beobachtungen_List
 
             ' Automatic correction is applied only to WHERE filters. The rewritten text is what
             ' gets executed, and it may also be what is saved further down.
-            If Optionen.AppSettings.SQLStatement_Synatxkorrektur And FilterModus = clsBeobachtungenList.eFilterModus.ssfWhere Then
+            If Optionen.AppSettings.SQLStatement_Synatxkorrektur And FilterModus = clsBeobachtungenList.eFilterModus.BenutzerSQL Then
                 FilterText = Beobachtungen.UpdateWhereClauseSyntax(FilterText)
             End If
 
@@ -53,11 +53,11 @@ Partial Public Class Beobachtungen_List
                 ' The user's original text is saved in preference to the corrected one, so the
                 ' registry keeps what the user typed. Only WHERE filters are stored, and the text
                 ' is saved before the query result is evaluated, so failing filters are kept too.
-                If FilterModus = clsBeobachtungenList.eFilterModus.ssfWhere Then
+                If FilterModus = clsBeobachtungenList.eFilterModus.BenutzerSQL Then
                     _App.NetObjects.Registry.Save34uFormSetting(Me.Application.Version.AppTitle, cRegistryName, "FilterText", FilterTextOriginal)
                 End If
             Else
-                If FilterModus = clsBeobachtungenList.eFilterModus.ssfWhere Then
+                If FilterModus = clsBeobachtungenList.eFilterModus.BenutzerSQL Then
                     _App.NetObjects.Registry.Save34uFormSetting(Me.Application.Version.AppTitle, cRegistryName, "FilterText", FilterText)
                 End If
             End If
@@ -77,7 +77,7 @@ Partial Public Class Beobachtungen_List
                 Select Case FilterModus
                     ' In DBF mode the search text only marks the import. The event is raised once
                     ' the grid has been filled, and the list is not refreshed.
-                    Case clsBeobachtungenList.eFilterModus.ssfLoadDBFFile
+                    Case clsBeobachtungenList.eFilterModus.DBFFileLoaded
                         ' anderer Inhalt für Suchstring. Dieser wird nur als Indikator zum Thema DBF-Import zugerechnet.
                         ' Sobald das DataGrid befüllt wurde, kann die weitere Abarbeitung erfolgen.
                         RaiseEvent DBFFileLoaded()
@@ -144,8 +144,8 @@ Partial Public Class Beobachtungen_List
                     ' FrmSQLText window, whose SQL frame is shown only when the user's ShowSQL is
                     ' set.
                     Select Case _App.User.UserGroup
-                        Case clsBenutzer.eAccessProfiles.Controlling, clsBenutzer.eAccessProfiles.Mitarbeiter, clsBenutzer.eAccessProfiles.Praktikant, clsBenutzer.eAccessProfiles.Studium, _
-                             clsBenutzer.eAccessProfiles.Admin, clsBenutzer.eAccessProfiles.Superadmin
+                        Case clsEnums.eUserGroup.Erfasser_2, _
+                             clsEnums.eUserGroup.Admin_3, clsEnums.eUserGroup.DatenbankAdmin_4
 
                             If SQLText <> "" Then
                                 SQLText = vbNewLine & vbNewLine & SQLText.Trim
@@ -288,7 +288,7 @@ Partial Public Class Beobachtungen_List
 
         ' This compares enum values, so the access profiles must stay ordered with Mitarbeiter as
         ' the lowest group allowed to run commands.
-        If _App.User.UserGroup < clsBenutzer.eAccessProfiles.Mitarbeiter Then Exit Sub
+        If _App.User.UserGroup < clsEnums.eUserGroup.Erfasser_2 Then Exit Sub
 
         Dim Index As Integer
         Dim TableName As String
@@ -399,7 +399,7 @@ Partial Public Class Beobachtungen_List
                 dsData = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT TOP 1000 * FROM " & TableName, _
                                                            _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 
-            Case Standard.BaseClasses.Enums.eDBMS.eSQLServer, Standard.BaseClasses.Enums.eDBMS.OdbcSQLServer
+            Case Standard.BaseClasses.Enums.eDBMS.eSQLServer, Standard.BaseClasses.Enums.eDBMS.ODBC
                 dsData = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT TOP (1000) * FROM " & TableName, _
                                                            _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 

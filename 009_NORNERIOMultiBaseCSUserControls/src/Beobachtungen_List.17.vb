@@ -264,8 +264,8 @@ Partial Public Class Beobachtungen_List
 
         ' The prompt item and its separator are shown only for application types ordered after
         ' Development in the enum.
-        _ContextMenuFilterBar.Items.Item(eMenu.cCMenu_FilterBar_KIPrompt.ToString).Visible = Application.Version.AppType > clsApplication_Version.eAppTypes.Development
-        _ContextMenuFilterBar.Items.Item(eMenu.cCMenu_FilterBar_KIPromptSeperator.ToString).Visible = Application.Version.AppType > clsApplication_Version.eAppTypes.Development
+        _ContextMenuFilterBar.Items.Item(eMenu.cCMenu_FilterBar_KIPrompt.ToString).Visible = Application.Version.AppType > clsEnums.eAppType.Home
+        _ContextMenuFilterBar.Items.Item(eMenu.cCMenu_FilterBar_KIPromptSeperator.ToString).Visible = Application.Version.AppType > clsEnums.eAppType.Home
 
     End Sub
 

@@ -128,7 +128,7 @@ Partial Public Class Beobachtungen_List
         If MenuItem IsNot Nothing Then MenuItem.Enabled = GridGroupingControl.Table.SelectedRecords.Count > 0
 
         ' This relies on the order of eAppType: only types ranked above LiteraturLocal can export.
-        _ContextMenu.Items(eMenu.cCMenu_List_Export.ToString).Visible = _App.Version.AppType > clsEnums.eAppType.LiteraturLocal
+        _ContextMenu.Items(eMenu.cCMenu_List_Export.ToString).Visible = _App.Version.AppType > clsEnums.eAppType.Home
         _ContextMenu.Items(eMenu.cCMenu_List_Export.ToString).Enabled = GridGroupingControl.Table.Records.Count > 0
 
         _ContextMenu.Items(eMenu.cCMenu_List_Duplikate.ToString).Visible = FilterModus = clsBeobachtungenList.eFilterModus.Duplikate
@@ -218,15 +218,15 @@ Partial Public Class Beobachtungen_List
 
         ' WKT copy and the web tile map are hidden only in LiteraturLocal. Their enabled state was
         ' set above regardless.
-        MenuItem.DropDownItems(eMenu.cCMenu_List_Ort_CopyWKT.ToString).Visible = Not _App.Version.AppType = clsEnums.eAppType.LiteraturLocal
-        MenuItem.DropDownItems(eMenu.cCMenu_List_Ort_ShowInWebTileMap.ToString).Visible = Not _App.Version.AppType = clsEnums.eAppType.LiteraturLocal
+        MenuItem.DropDownItems(eMenu.cCMenu_List_Ort_CopyWKT.ToString).Visible = Not _App.Version.AppType = clsEnums.eAppType.Home
+        MenuItem.DropDownItems(eMenu.cCMenu_List_Ort_ShowInWebTileMap.ToString).Visible = Not _App.Version.AppType = clsEnums.eAppType.Home
 
         ' Lock status was enabled earlier, but its visibility is settled last. It is shown only
         ' for SightingsRemote with both the lock permission and the change-lock right, and then
         ' still subject to the user option.
         Select Case _App.Version.AppType
-            Case clsEnums.eAppType.SightingsRemote
-                If _App.UserRights.AllowLockItems And _App.User.HasRights(clsEnums.eUserRights.eChangeLockStatus, "", "", "") Then
+            Case clsEnums.eAppType.WetNet
+                If _App.UserRights.AllowLockItems And _App.User.HasRights(clsEnums.eUserRights.eEditLockStatus, "", "", "") Then
                     _ContextMenu.Items(eMenu.cCMenu_List_EditLockStatus.ToString).Visible = Application.Optionen.ContextMenuItems.List_IsAenderungsschutz
                     MenuItem = _ContextMenu.Items(eMenu.cCMenu_List_EditLockStatus.ToString)
                     If MenuItem IsNot Nothing Then
@@ -306,7 +306,7 @@ Partial Public Class Beobachtungen_List
         ' labelled "Beobachtungen" only in AlleBeobachtungen mode and "Treffer" in every other
         ' mode.
         If RecordCount > -1 Then
-            If Beobachtungen.FilterModus = clsBeobachtungenList.eFilterModus.AlleBeobachtungen Then
+            If Beobachtungen.FilterModus = clsBeobachtungenList.eFilterModus.KeinFilter Then
                 Text = BaseClasses.clsGlobalFunctions.FormatTausendertrennzeichen(RecordCount) & " Beobachtungen"
             Else
                 Text = BaseClasses.clsGlobalFunctions.FormatTausendertrennzeichen(RecordCount) & " Treffer"
@@ -349,7 +349,7 @@ Partial Public Class Beobachtungen_List
                             ' NZ turns a missing owner into 0, which gives no tip. Owner 1511 gets
                             ' fixed text. Every other owner shows the official-element value if it
                             ' is non-empty.
-                            Select Case clsGlobalFunctions.NZ(ParentBeobachtung(GridGroupingControl.Column_DataBaseFieldName("ID_Owner")), 0)
+                            Select Case NORNERIO.Standard.Components.clsGlobalFunctions.NZ(ParentBeobachtung(GridGroupingControl.Column_DataBaseFieldName("ID_Owner")), 0)
                                 Case 1511
                                     e.Inner.Style.CellTipText = "Beobachter aus öffentlichem Verzeichnis"
                                     Exit Sub

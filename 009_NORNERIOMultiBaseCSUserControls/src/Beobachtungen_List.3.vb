@@ -87,11 +87,11 @@ Partial Public Class Beobachtungen_List
             Dim MyForm As frmSearchFile
             ' A single form instance is created on first use and kept in the application's object
             ' store. Later calls return that same shared instance.
-            If Not _App.Objects.Exists(clsApplication_Objects.eObjects.frmSearchFile) Then
+            If Not _App.Objects.Exists(clsApplication_Objects.eObjects.SearchFile) Then
                 MyForm = New frmSearchFile(_App)
-                _App.Objects.AddObject(clsApplication_Objects.eObjects.frmSearchFile, MyForm)
+                _App.Objects.AddObject(clsApplication_Objects.eObjects.SearchFile, MyForm)
             End If
-            Return _App.Objects.GetObject(clsApplication_Objects.eObjects.frmSearchFile)
+            Return _App.Objects.GetObject(clsApplication_Objects.eObjects.SearchFile)
         End Get
     End Property
 

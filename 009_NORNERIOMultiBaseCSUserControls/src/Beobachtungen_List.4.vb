@@ -243,7 +243,7 @@ Partial Public Class Beobachtungen_List
         Get
             ' An SQL query takes precedence over whatever mode Beobachtungen reports.
             If _IsSQLQuery Then
-                Return clsBeobachtungenList.eFilterModus.SQL
+                Return clsBeobachtungenList.eFilterModus.BenutzerSQL
             Else
                 Return Beobachtungen.FilterModus
             End If

@@ -10,7 +10,6 @@ Partial Public Class Beobachtungen_List
     ''' this key, which reads "UserControls.Beobachtungen_List". Renaming the class changes the key,
     ''' and the settings already stored are no longer found.
     ''' </summary>
-    Private Const cRegistryName As String = "UserControls." & NameOf(Beobachtungen_List)
 #End Region
 
 #Region "Events"
@@ -45,7 +44,7 @@ Partial Public Class Beobachtungen_List
 
         'Wenn es sich um einen NEUEINTRAG handelt, nur Benutzerrechte beachten
         If GUID_Daten.Trim = "" Then
-            If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.DatenNew, "", ErrorText, "") Then
+            If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.eAddNew, "", ErrorText, "") Then
                 Return True
             Else
                 If ShowMessage Then MessageBox.Show(ErrorText, _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -69,14 +68,14 @@ Partial Public Class Beobachtungen_List
                 'Bei Access wird aus Zeitgründen nicht der Datenbesitzer geprüft
                 Return True
 
-            Case Standard.BaseClasses.Enums.eDBMS.ADOCE
+            Case Standard.BaseClasses.Enums.eDBMS.eSQLServerCompact
                 'AdoCE hat nicht den Funktionsumfang von MultiBase und speichert immer einen gesetzten LOCK-User
                 Return True
         End Select
 
 
         'Status 3: Datenbesitzer?
-        If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.DatenEdit, Functions.GetGUID_User("tblDaten", "GUID_Daten=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Daten, _App.Database.OLEDBConnection, ",", True), _App), ErrorText, "") Then
+        If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.eEdit, Functions.GetGUID_User("tblDaten", "GUID_Daten=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Daten, _App.Database.OLEDBConnection, ",", True), _App), ErrorText, "") Then
             Return True
         Else
             If ShowMessage Then MessageBox.Show(ErrorText, _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -91,7 +90,7 @@ Partial Public Class Beobachtungen_List
 
         'Wenn es sich um einen NEUEINTRAG handelt, nur Benutzerrechte beachten
         If GUID_Ort.Trim = "" Then
-            If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.GeomNew, "", ErrorText, "") Then
+            If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.eAddNewOrt, "", ErrorText, "") Then
                 Return True
             Else
                 If ShowMessage Then MessageBox.Show(ErrorText, _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -113,14 +112,14 @@ Partial Public Class Beobachtungen_List
                 'Bei Access wird aus Zeitgründen nicht der Datenbesitzer geprüft
                 Return True
 
-            Case Standard.BaseClasses.Enums.eDBMS.ADOCE
+            Case Standard.BaseClasses.Enums.eDBMS.eSQLServerCompact
                 'AdoCE hat nicht den Funktionsumfang von MultiBase und speichert immer einen gesetzten LOCK-User
                 Return True
         End Select
 
 
         'Status 3: Datenbesitzer?
-        If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.GeomEdit, Functions.GetGUID_User("tblGeometrie", "GUID_Ort=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Ort, _App.Database.OLEDBConnection, ",", True), _App), ErrorText, "") Then
+        If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.eEditOrt, Functions.GetGUID_User("tblGeometrie", "GUID_Ort=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Ort, _App.Database.OLEDBConnection, ",", True), _App), ErrorText, "") Then
             Return True
         Else
             If ShowMessage Then MessageBox.Show(ErrorText, _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -152,14 +151,14 @@ Partial Public Class Beobachtungen_List
                 'Bei Access wird aus Zeitgründen nicht der Datenbesitzer gleich mitgeprüft
                 Return True
 
-            Case Standard.BaseClasses.Enums.eDBMS.ADOCE
+            Case Standard.BaseClasses.Enums.eDBMS.eSQLServerCompact
                 'AdoCE hat nicht den Funktionsumfang von MultiBase und speichert immer einen gesetzten LOCK-User
                 Return True
         End Select
 
 
         'Status 3: Datenbesitzer?
-        If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.DatenDelete, Functions.GetGUID_User("tblDaten", "GUID_Daten=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Daten, _App.Database.OLEDBConnection, ",", True), _App), ErrorText, "") Then
+        If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.eDelete, Functions.GetGUID_User("tblDaten", "GUID_Daten=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Daten, _App.Database.OLEDBConnection, ",", True), _App), ErrorText, "") Then
             Return True
         Else
             If ShowMessage Then MessageBox.Show(ErrorText, _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -322,7 +321,7 @@ Partial Public Class Beobachtungen_List
             If _App Is Nothing Then Return False
 
             'Globale Einstellung nicht anzeigen
-            If _App.Version.AppType = Standard.BaseClasses.Enums.eAppType.FieldClient Then Return False
+            If _App.Version.AppType = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eAppType.Home Then Return False
 
             ' The registry is read once per control. Later reads use the cached value until the
             ' setter replaces it. Field clients always get False and never read the stored
@@ -451,7 +450,7 @@ Partial Public Class Beobachtungen_List
         If _IsInit Then Return
 
         ' Field clients get the second panel collapsed.
-        If _App.Version.AppType = Standard.BaseClasses.Enums.eAppType.FieldClient Then SplitContainer.Panel2Collapsed = True
+        If _App.Version.AppType = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eAppType.Home Then SplitContainer.Panel2Collapsed = True
 
         '****************************************************************
         '*** 16x19 Bilder für Kategorie1 festlegen
@@ -572,7 +571,7 @@ Partial Public Class Beobachtungen_List
         '****************************************************************
         '*** FilterBar laden ALS LETZTES!!!
         '****************************************************************
-        If _App.Version.AppType > Standard.BaseClasses.Enums.eAppType.FieldClient Then
+        If _App.Version.AppType > NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eAppType.Home Then
             ' Runs only for app types ordered after FieldClient in the enum, and only when a
             ' filter bar exists. The saved filter text is applied after the column setup.
             If _FilterBar IsNot Nothing Then _FilterBar.FilterText = _App.NetObjects.Registry.Get34uFormSetting(Application.Version.AppTitle, Beobachtungen_List.cRegistryName, "FilterText", "")
@@ -616,7 +615,7 @@ Partial Public Class Beobachtungen_List
         If bReset Then Beobachtungen.Reset()
     End Sub
 
-    Public Sub Dispose()
+    Public Overloads Sub Dispose()
         ' The grid is detached before the dataset is disposed, so it is never bound to a disposed
         ' source.
         GridGroupingControl.DataSource = Nothing

@@ -145,7 +145,7 @@ Partial Public Class Beobachtungen_List
             ' The map selection entry exists only in the MultiBaseCS_Full app type. Code that
             ' looks up cCMenu_List_ShowSelectedInMap must allow for it being absent in other
             ' editions.
-            If (_App.Version.AppType = clsEnums.eAppType.MultiBaseCS_Full) Then
+            If (_App.Version.AppType = clsEnums.eAppType.Professional) Then
                 .AddToolStripMenuItem(_ContextMenu, eMenu.cCMenu_List_ShowSelectedInMap.ToString, "Ausgewählte Beobachtungen in Karte anzeigen", eMenu.cCMenu_List_ShowSelectedInMap, Nothing, "Ausgewählte Beobachtungen in Karte anzeigen", ToolStripItemDisplayStyle.Text, AddressOf Me.Menu_Clicked)
             End If
 

@@ -37,12 +37,12 @@ Partial Public Class Beobachtungen_List
 
         With _ColSelection
             Select Case _App.Version.AppEdition
-                Case clsEnums.eAppEdition.StandardAppEdition
+                Case clsEnums.eAppEdition.NoSpecificEdition
                     .AddType("Datenfelder", Nothing)
                     .AddType("Zusatzfelder", Nothing)
                 Case Else
                     Select Case _App.Database.DBMS
-                        Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.dbmsAccess, NORNERIO.Standard.BaseClasses.Enums.eDBMS.dbmsCalamares
+                        Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, NORNERIO.Standard.BaseClasses.Enums.eDBMS.dbmsCalamares
                             .AddType("Aufnahmedaten", Nothing)
                             .AddType("Datenfelder", Nothing)
                             .AddType("Ortsdaten", Nothing)

@@ -87,7 +87,7 @@ Partial Public Class Beobachtungen_List
 				Dim Fehler As String = ""
 				' Rights are checked before the event is raised. When the rights check gives no
 				' reason, a generic message is shown instead of an empty box.
-				If Not Application.User.HasRights(clsEnums.eUserRights.canDeleteDatasets, "", Fehler, "") Then
+				If Not Application.User.HasRights(clsEnums.eUserRights.eDelete, "", Fehler, "") Then
 					If Fehler.Trim = "" Then Fehler = "Sie besitzen keine Berechtigung für diese Aktion."
 					MessageBox.Show(Fehler, Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 					Return
@@ -163,7 +163,7 @@ Partial Public Class Beobachtungen_List
 				If GridGroupingControl.Table.SelectedRecords.Count = 0 Then Return
 				If Not GridGroupingControl.TableDescriptor.Columns.Contains("GUID_Daten") Then Return
 				Dim Fehler As String = ""
-				If Not Application.User.HasRights(clsEnums.eUserRights.canDeleteDatasets, "", Fehler, "") Then
+				If Not Application.User.HasRights(clsEnums.eUserRights.eDelete, "", Fehler, "") Then
 					If Fehler.Trim = "" Then Fehler = "Sie besitzen keine Berechtigung für diese Aktion."
 					MessageBox.Show(Fehler, Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 					Return
@@ -181,7 +181,7 @@ Partial Public Class Beobachtungen_List
 				If GridGroupingControl.Table.FilteredRecords.Count = 0 Then Return
 				If Not GridGroupingControl.TableDescriptor.Columns.Contains("GUID_Daten") Then Return
 				Dim Fehler As String = ""
-				If Not Application.User.HasRights(clsEnums.eUserRights.canDeleteDatasets, "", Fehler, "") Then
+				If Not Application.User.HasRights(clsEnums.eUserRights.eDelete, "", Fehler, "") Then
 					If Fehler.Trim = "" Then Fehler = "Sie besitzen keine Berechtigung für diese Aktion."
 					MessageBox.Show(Fehler, Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 					Return
@@ -255,7 +255,7 @@ Partial Public Class Beobachtungen_List
 				If GridGroupingControl.Table.SelectedRecords.Count = 0 Then Return
 				If Not GridGroupingControl.TableDescriptor.Columns.Contains("GUID_Daten") Then Return
 				Dim Fehler As String = ""
-				If Not Application.User.HasRights(clsEnums.eUserRights.canEditDatasets, "", Fehler, "") Then
+				If Not Application.User.HasRights(clsEnums.eUserRights.eEdit, "", Fehler, "") Then
 					If Fehler.Trim = "" Then Fehler = "Sie besitzen keine Berechtigung für diese Aktion."
 					MessageBox.Show(Fehler, Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 					Return
@@ -563,7 +563,7 @@ Partial Public Class Beobachtungen_List
 				Next
 				' The grid is redrawn after the bookmark list changes, since that change is made
 				' outside the grid's data.
-				_App.User.UserSettings.BookmarksChangeList(GUIDCol, clsEnums.eBookmarkEntity.oeBeobachtungen)
+				_App.User.UserSettings.BookmarksChangeList(GUIDCol, clsEnums.eBookmarkEntity.Beobachtungen)
 				GridGroupingControl.Refresh()
 			Case 200016		' auf Webkarte unter Hilfe öffnen
 				If GridGroupingControl.Table.SelectedRecords.Count <> 1 Then Return
@@ -601,11 +601,11 @@ Partial Public Class Beobachtungen_List
 				' Replaces the whole filter text rather than inserting at the cursor.
 				If _FilterBar IsNot Nothing Then _FilterBar.FilterText = "WHERE "
 			Case 100012		'Filterleiste-FontSize Normal
-				If _FilterBar IsNot Nothing Then _FilterBar.FontSize = FilterBar.eFontSize.eNormalFONT
+				If _FilterBar IsNot Nothing Then _FilterBar.FontSize = FilterBar.eFontSize.Small
 			Case 100013		'Filterleiste-FontSize Groß
-				If _FilterBar IsNot Nothing Then _FilterBar.FontSize = FilterBar.eFontSize.eGroßFONT
+				If _FilterBar IsNot Nothing Then _FilterBar.FontSize = FilterBar.eFontSize.Medium
 			Case 100014		'Filterleiste-FontSize Extra Groß
-				If _FilterBar IsNot Nothing Then _FilterBar.FontSize = FilterBar.eFontSize.eExtraGroßFONT
+				If _FilterBar IsNot Nothing Then _FilterBar.FontSize = FilterBar.eFontSize.Large
 			Case 100011		'Choose Simple Syntax Help
 				' Flips the help mode and rebuilds the filter with PrepareFilter so the change
 				' applies at once.
@@ -636,7 +636,7 @@ Partial Public Class Beobachtungen_List
 					MessageBox.Show("Es wurde bisher kein Filter ausgeführt.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 					Return
 				End If
-				Dim infrmX As New frmInputExt(_App.Version.AppTitle, "aktueller benutzerdefinierter Filter:", sSQL)
+				Dim infrmX As New NORNERIO.Standard.Components.Forms.frmInputExt(_App.Version.AppTitle, "aktueller benutzerdefinierter Filter:", sSQL)
 				With infrmX
 					.Size = New Size(600, 400)
 					.IsReadOnly = True
@@ -651,7 +651,7 @@ Partial Public Class Beobachtungen_List
 					MessageBox.Show("Es wurde bisher kein SQL-Statement ausgeführt.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 					Return
 				End If
-				Dim infrmX As New frmInputExt(_App.Version.AppTitle, "zuletzt ausgeführtes SQL-Statement:", sSQL)
+				Dim infrmX As New NORNERIO.Standard.Components.Forms.frmInputExt(_App.Version.AppTitle, "zuletzt ausgeführtes SQL-Statement:", sSQL)
 				With infrmX
 					.Size = New Size(800, 600)
 					.IsReadOnly = True

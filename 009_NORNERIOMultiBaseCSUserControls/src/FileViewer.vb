@@ -48,12 +48,12 @@ Public Class FileViewer
         Get
             ' A single search form is stored in the application's object registry. It is created
             ' on first use and then shared by every viewer.
-            If _App.Objects.Exists(clsApplication_Objects.eObjects.frmSearchFile) = False Then
+            If _App.Objects.Exists(clsApplication_Objects.eObjects.SearchFile) = False Then
                 Dim oForm As New frmSearchFile(_App)
-                _App.Objects.AddObject(clsApplication_Objects.eObjects.frmSearchFile, oForm)
+                _App.Objects.AddObject(clsApplication_Objects.eObjects.SearchFile, oForm)
             End If
 
-            Return _App.Objects.GetObject(clsApplication_Objects.eObjects.frmSearchFile)
+            Return _App.Objects.GetObject(clsApplication_Objects.eObjects.SearchFile)
         End Get
     End Property
 

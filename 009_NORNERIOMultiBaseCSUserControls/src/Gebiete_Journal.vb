@@ -14,7 +14,7 @@ Public Class Gebiete_Journal
     ''' <summary>
     ''' Until a caller sets ID_JournalTyp, the control shows hazards.
     ''' </summary>
-    Private _ID_JournalTyp As clsEnums.eOrtJournalType = clsEnums.eOrtJournalType.Gefaehrdungen
+    Private _ID_JournalTyp As clsEnums.eOrtJournalType = clsEnums.eOrtJournalType.Gefaehrung
     '
     Private WithEvents _ContextMenu As ContextMenuStrip
     Public Event ItemAdded()
@@ -35,19 +35,19 @@ Public Class Gebiete_Journal
             ' last.
             _ID_JournalTyp = value
             Select Case _ID_JournalTyp
-                Case clsEnums.eOrtJournalType.Gefaehrdungen
+                Case clsEnums.eOrtJournalType.Gefaehrung
                     cmdJournal_Add.ToolTipTitle = "Neue Gefährung hinzufügen"
                     cmdJournal_Delete.ToolTipTitle = "ausgewählte Gefährung(en) löschen"
                     cmdJournal_Edit.ToolTipTitle = "ausgewählte Gefährung bearbeiten"
                     '
                     HeaderMain.Values.Heading = "Gefährungen"
-                Case clsEnums.eOrtJournalType.Konflikte
+                Case clsEnums.eOrtJournalType.Konflikt
                     cmdJournal_Add.ToolTipTitle = "Neuen Konflikt hinzufügen"
                     cmdJournal_Delete.ToolTipTitle = "ausgewählte Konflikt(e) löschen"
                     cmdJournal_Edit.ToolTipTitle = "ausgewählten Konflikt bearbeiten"
                     '
                     HeaderMain.Values.Heading = "Konflikte"
-                Case clsEnums.eOrtJournalType.Massnahmen
+                Case clsEnums.eOrtJournalType.Massnahme
                     cmdJournal_Add.ToolTipTitle = "Neue Maßnahme hinzufügen"
                     cmdJournal_Delete.ToolTipTitle = "ausgewählte Maßnahme(n) löschen"
                     cmdJournal_Edit.ToolTipTitle = "ausgewählte Maßnahme bearbeiten"
@@ -246,11 +246,11 @@ Public Class Gebiete_Journal
         End With
         '
         Select Case ID_JournalTyp
-            Case clsEnums.eOrtJournalType.Gefaehrdungen
+            Case clsEnums.eOrtJournalType.Gefaehrung
                 Call GridGroupingEx.SetDataSource(Ort.Gefaehrdungen(False).Tables(0), False, True)
-            Case clsEnums.eOrtJournalType.Konflikte
+            Case clsEnums.eOrtJournalType.Konflikt
                 Call GridGroupingEx.SetDataSource(Ort.Konflikte(False).Tables(0), False, True)
-            Case clsEnums.eOrtJournalType.Massnahmen
+            Case clsEnums.eOrtJournalType.Massnahme
                 Call GridGroupingEx.SetDataSource(Ort.Massnahmen(False).Tables(0), False, True)
             Case Else '
                 ' nichts tun...
@@ -403,7 +403,7 @@ Public Class Gebiete_Journal
         _ContextMenu.Items(cCMenu_Delete.ToString).Enabled = CanEdit AndAlso (GridGroupingEx.Table.SelectedRecords.Count > 0)
         '
         Select Case ID_JournalTyp
-            Case clsEnums.eOrtJournalType.Gefaehrdungen
+            Case clsEnums.eOrtJournalType.Gefaehrung
                 _ContextMenu.Items(cCMenu_AddNew.ToString).Text = "Gefährdung hinzufügen"
                 _ContextMenu.Items(cCMenu_Delete.ToString).Text = "Gefährdung(en) löschen"
                 '
@@ -412,7 +412,7 @@ Public Class Gebiete_Journal
                 Else
                     _ContextMenu.Items(cCMenu_Edit.ToString).Text = "Gefährdung bearbeiten"
                 End If
-            Case clsEnums.eOrtJournalType.Konflikte
+            Case clsEnums.eOrtJournalType.Konflikt
                 _ContextMenu.Items(cCMenu_AddNew.ToString).Text = "Konflikt hinzufügen"
                 _ContextMenu.Items(cCMenu_Delete.ToString).Text = "Konflikt(e) löschen"
                 '
@@ -421,7 +421,7 @@ Public Class Gebiete_Journal
                 Else
                     _ContextMenu.Items(cCMenu_Edit.ToString).Text = "Konflikt bearbeiten"
                 End If
-            Case clsEnums.eOrtJournalType.Massnahmen
+            Case clsEnums.eOrtJournalType.Massnahme
                 _ContextMenu.Items(cCMenu_AddNew.ToString).Text = "Maßnahme hinzufügen"
                 _ContextMenu.Items(cCMenu_Delete.ToString).Text = "Maßnahme(n) löschen"
                 '
@@ -440,15 +440,15 @@ Public Class Gebiete_Journal
         If (GridGroupingEx.Table.Records.Count = 0) Then Exit Sub
         '
         Select Case ID_JournalTyp
-            Case clsEnums.eOrtJournalType.Gefaehrdungen
+            Case clsEnums.eOrtJournalType.Gefaehrung
                 sTitle = "Gefährungen"
                 ' Filter index 1 preselects the xlsx format. Each journal type remembers its own
                 ' last export file under its own key.
                 sFilename = _App.ShowSaveFileDialog("Daten speichern", Me.cRegistryName, "LastJournalExportXLSFileGefaehrdungen", "Microsoft Excel-Dateien (*.xlsx)|*.xlsx|OpenDocument Spreadsheet (*.ods)|*.ods", 1, ".xlsx", "Gefährdungen.xlsx")
-            Case clsEnums.eOrtJournalType.Konflikte
+            Case clsEnums.eOrtJournalType.Konflikt
                 sTitle = "Konflikte"
                 sFilename = _App.ShowSaveFileDialog("Daten speichern", Me.cRegistryName, "LastJournalExportXLSFileKonflikte", "Microsoft Excel-Dateien (*.xlsx)|*.xlsx|OpenDocument Spreadsheet (*.ods)|*.ods", 1, ".xlsx", "Konflikte.xlsx")
-            Case clsEnums.eOrtJournalType.Massnahmen
+            Case clsEnums.eOrtJournalType.Massnahme
                 sTitle = "Maßnahmen"
                 sFilename = _App.ShowSaveFileDialog("Daten speichern", Me.cRegistryName, "LastJournalExportXLSFileMassnahmen", "Microsoft Excel-Dateien (*.xlsx)|*.xlsx|OpenDocument Spreadsheet (*.ods)|*.ods", 1, ".xlsx", "Maßnahmen.xlsx")
         End Select

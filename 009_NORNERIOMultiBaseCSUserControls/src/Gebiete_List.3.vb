@@ -151,11 +151,11 @@ Partial Public Class Gebiete_List
         Get
             ' One frmSearchFile per application is stored in _App.Objects, so every list control
             ' reuses the same form. It is created on first request.
-            If _App.Objects.Exists(clsApplication_Objects.eObjects.frmSearchFile) = False Then
+            If _App.Objects.Exists(clsApplication_Objects.eObjects.SearchFile) = False Then
                 Dim ext As New frmSearchFile(_App)
-                _App.Objects.AddObject(clsApplication_Objects.eObjects.frmSearchFile, ext)
+                _App.Objects.AddObject(clsApplication_Objects.eObjects.SearchFile, ext)
             End If
-            Return _App.Objects.GetObject(clsApplication_Objects.eObjects.frmSearchFile)
+            Return _App.Objects.GetObject(clsApplication_Objects.eObjects.SearchFile)
         End Get
     End Property
 

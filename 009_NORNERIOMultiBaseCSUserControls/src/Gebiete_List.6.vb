@@ -844,7 +844,7 @@ Partial Public Class Gebiete_List
                 ' The rights check comes before the selection check, so a user without rights sees
                 ' the message even with nothing selected. OrElse skips HasRights when
                 ' AllowLockItems is already False.
-                If _App.UserRights.AllowLockItems = False OrElse _App.User.HasRights(eUserRights.AllowChangeLockStatus, "", Meldung, "") = False Then
+                If _App.UserRights.AllowLockItems = False OrElse _App.User.HasRights(eUserRights.eEditLockStatus, "", Meldung, "") = False Then
                     MessageBox.Show("Sie besitzen keine Rechte zum Ändern des Änderungsschutzes.")
                     Exit Sub
                 End If
@@ -881,7 +881,7 @@ Partial Public Class Gebiete_List
             Case cCMenu_List_Set_Lock_Status
                 Dim Meldung As String = ""
                 ' Same rights rule as for removing the lock.
-                If _App.UserRights.AllowLockItems = False OrElse _App.User.HasRights(eUserRights.AllowChangeLockStatus, "", Meldung, "") = False Then
+                If _App.UserRights.AllowLockItems = False OrElse _App.User.HasRights(eUserRights.eEditLockStatus, "", Meldung, "") = False Then
                     MessageBox.Show("Sie besitzen keine Rechte zum Ändern des Änderungsschutzes.")
                     Exit Sub
                 End If
@@ -914,7 +914,7 @@ Partial Public Class Gebiete_List
                 Dim Meldung As String = ""
                 ' An ID_Owner of zero or less refuses the change regardless of HasRights, which
                 ' OrElse then does not call.
-                If _App.UserRights.ID_Owner <= 0 OrElse _App.User.HasRights(eUserRights.SetOffiziell, "", Meldung, "") = False Then
+                If _App.UserRights.ID_Owner <= 0 OrElse _App.User.HasRights(eUserRights.eEditOffiziellStatus, "", Meldung, "") = False Then
                     MessageBox.Show("Sie besitzen keine Rechte zum Entfernen des offiziellen Status.")
                     Exit Sub
                 End If
@@ -945,7 +945,7 @@ Partial Public Class Gebiete_List
             Case cCMenu_List_Set_OffiziellStatus
                 Dim Meldung As String = ""
                 ' Same rights rule as for removing the official status.
-                If _App.UserRights.ID_Owner <= 0 OrElse _App.User.HasRights(eUserRights.SetOffiziell, "", Meldung, "") = False Then
+                If _App.UserRights.ID_Owner <= 0 OrElse _App.User.HasRights(eUserRights.eEditOffiziellStatus, "", Meldung, "") = False Then
                     MessageBox.Show("Sie besitzen keine Rechte zum setzen des offiziellen Status.")
                     Exit Sub
                 End If

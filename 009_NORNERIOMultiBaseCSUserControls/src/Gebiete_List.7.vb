@@ -447,7 +447,7 @@ Partial Public Class Gebiete_List
             Dim strSQL As String
             Dim oDataset As DataSet
 
-            Dim oListSearchForm As New NORNERIO.Standard.Components.Forms.frmListSearch("", "")
+            Dim oListSearchForm As New NORNERIO.Standard.Components.Forms.DevEx.frmListSearch("", "")
 
             Dim oOrt As clsOrt
 

@@ -88,7 +88,7 @@ Partial Public Class Gebiete_List
         _App.NetObjects.Registry.Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "LastSpatialQueryBuffer", CStr(iBuffer))
 
         t_Orte = New clsOrte(_App)
-        t_Orte.DatasetTyp = clsOrte.eDatasetTyp.Geometrie
+        t_Orte.DatasetTyp = clsOrte.eDatasetTyp.tblOrte_Geometries
         t_Orte.IncludeDisabled = True
         t_Orte.IncludeGliederung = True
         ' Only geometry and coordinates are read here, so region and place-type joins are left
@@ -384,25 +384,25 @@ Partial Public Class Gebiete_List
                 .Clear()
 
                 .AddItem("Syntaxhilfe", "", True)
-                .AddItem("Filter-Assistent", clsFilterFields.eFilterType.ftAssistent, True)
+                .AddItem("Filter-Assistent", clsFilterFields.eFilterType.Orte_Query_Builder, True)
                 .AddSeparator()
 
                 .AddItem("UND Verknüpfung", "AND", True)
                 .AddItem("ODER Verknüpfung", "OR", True)
                 .AddSeparator()
 
-                .AddItem("Nach Ortsdetails", clsFilterFields.eFilterType.ftDetails_Ort, True)
-                .AddItem("Nach Ortstyp", clsFilterFields.eFilterType.ftOrt_Ortstyp, True)
+                .AddItem("Nach Ortsdetails", clsFilterFields.eFilterType.Orte_Details, True)
+                .AddItem("Nach Ortstyp", clsFilterFields.eFilterType.Orte_Ortstypen, True)
                 .AddSeparator()
                 ' Spatial filter entries are offered only above GIS_UND_Station and not on
                 ' PostgreSQL or SpatiaLite.
-                If _App.Version.AppType > clsApplication.eAppType.GIS_UND_Station Then
+                If _App.Version.AppType > clsEnums.eAppType.Professional Then
                     Select Case _App.Database.DBMS
-                        Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostgreSQL, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSpatialLite
+                        Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostgreSQL, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLite
                         Case Else
-                            .AddItem("Nach Rechteck (Filtermarkierung)", clsFilterFields.eFilterType.ftRechteck, True)
-                            .AddItem("Nach Polygon (Filtermarkierung)", clsFilterFields.eFilterType.ftPolygon, True)
-                            .AddItem("Nach Räumlicher Einheit (Filtermarkierung)", clsFilterFields.eFilterType.ftRegion, True)
+                            .AddItem("Nach Rechteck (Filtermarkierung)", clsFilterFields.eFilterType.Orte_Spatial_Rect, True)
+                            .AddItem("Nach Polygon (Filtermarkierung)", clsFilterFields.eFilterType.Orte_Spatial_Geometry, True)
+                            .AddItem("Nach Räumlicher Einheit (Filtermarkierung)", clsFilterFields.eFilterType.Orte_Regionen, True)
                             .AddSeparator()
                     End Select
                 End If

@@ -164,9 +164,9 @@ Public Class Gebiete_TimeLine
         End With
 
         With Functions
-            Call .AddToolStripMenuItem(Me._ContextMenu, cCMenu_AddNew.ToString, "Dokumentationseintrag hinzufügen", cCMenu_AddNew, Me._App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.note_add), "Dokumentationseintrag hinzufügen...", 1, AddressOf Menu_Clicked, Keys.None)
-            Call .AddToolStripMenuItem(Me._ContextMenu, cCMenu_Edit.ToString, "Dokumentationseintrag bearbeiten", cCMenu_Edit, Me._App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.note_edit), "Dokumentationseintrag bearbeiten...", 1, AddressOf Menu_Clicked, Keys.None)
-            Call .AddToolStripMenuItem(Me._ContextMenu, cCMenu_Delete.ToString, "Dokumentationseintrag löschen", cCMenu_Delete, Me._App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.trash), "Dokumentationseintrag löschen", 1, AddressOf Menu_Clicked, Keys.None)
+            Call .AddToolStripMenuItem(Me._ContextMenu, cCMenu_AddNew.ToString, "Dokumentationseintrag hinzufügen", cCMenu_AddNew, Me._App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.note_add), "Dokumentationseintrag hinzufügen...", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+            Call .AddToolStripMenuItem(Me._ContextMenu, cCMenu_Edit.ToString, "Dokumentationseintrag bearbeiten", cCMenu_Edit, Me._App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.note_edit), "Dokumentationseintrag bearbeiten...", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+            Call .AddToolStripMenuItem(Me._ContextMenu, cCMenu_Delete.ToString, "Dokumentationseintrag löschen", cCMenu_Delete, Me._App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.trash), "Dokumentationseintrag löschen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
         End With
 
         Me.GridGroupingEx.ContextMenuStrip = Me._ContextMenu
@@ -372,8 +372,8 @@ Public Class Gebiete_TimeLine
     Private Sub GridGroupingControl_QueryCellStyleInfo(ByVal sender As System.Object, ByVal e As Syncfusion.Windows.Forms.Grid.Grouping.GridTableCellStyleInfoEventArgs) Handles GridGroupingEx.QueryCellStyleInfo
         ' Only header and caption cells are handled here, and every one of them is marked handled.
         ' Format "B" writes a Guid in braces, as {xxxxxxxx-xxxx-xxxx-xxxx-xxxxxxxxxxxx}.
-        If e.TableCellIdentity.TableCellType = Syncfusion.Windows.Forms.Grid.Grouping.GridTableCellType.Header Or
-            e.TableCellIdentity.TableCellType = Syncfusion.Windows.Forms.Grid.Grouping.GridTableCellType.Caption Then
+        If e.TableCellIdentity.TableCellType = Syncfusion.Windows.Forms.Grid.Grouping.GridTableCellType.ColumnHeaderCell Or
+            e.TableCellIdentity.TableCellType = Syncfusion.Windows.Forms.Grid.Grouping.GridTableCellType.GroupCaptionCell Then
             If e.TableCellIdentity.Column.FieldDescriptor.FieldPropertyType Is System.Type.GetType("System.DateTime") Then
                 e.Style.Format = "dd/MM/yyyy"
                 e.Handled = True

@@ -155,7 +155,7 @@ Public Class KorrekturElemente
             Dim LockStatusProvider As String = "LockStatusProvider"
 
             If _IconPainter Is Nothing Then
-                _IconPainter = New IconPaint(LockStatusProvider & ".", GetType(Beobachtungen_List).Assembly)
+                _IconPainter = New IconPaint(LockStatusProvider & ".", GetType(KorrekturElemente).Assembly)
             End If
             Return _IconPainter
 

@@ -14,7 +14,7 @@ Public Class KorrekturElemente_List
     Private _ImageList As ImageList = Nothing
 
     Private _TypIconsField As String = ""
-    Private _Filter_ID_Status As BaseClasses.clsEnums.eKorrekturElementStatus = BaseClasses.clsEnums.eKorrekturElementStatus.Undefined
+    Private _Filter_ID_Status As BaseClasses.clsEnums.eKorrekturElementStatus = CType(-1, BaseClasses.clsEnums.eKorrekturElementStatus)
 
     Private Shared _IconPainter As Syncfusion.Drawing.IconPaint
 
@@ -120,7 +120,7 @@ Public Class KorrekturElemente_List
             If _IconPainter Is Nothing Then
                 ' This painter is shared and created once per process. It loads resources prefixed
                 ' "LockStatusProvider." from the assembly of Beobachtungen_List.
-                _IconPainter = New Syncfusion.Drawing.IconPaint(strIdentifier & ".", GetType(Beobachtungen_List).Assembly)
+                _IconPainter = New Syncfusion.Drawing.IconPaint(strIdentifier & ".", GetType(KorrekturElemente_List).Assembly)
             End If
 
             Return _IconPainter
@@ -165,7 +165,7 @@ Public Class KorrekturElemente_List
 
 
     Public Sub Filter_Status_Clear()
-        _Filter_ID_Status = BaseClasses.clsEnums.eKorrekturElementStatus.Undefined
+        _Filter_ID_Status = CType(-1, BaseClasses.clsEnums.eKorrekturElementStatus)
 
         Me.FillGrid(True)
     End Sub
@@ -509,7 +509,7 @@ Public Class KorrekturElemente_List
 
     Public Sub EditSelectedKorrekturElemente()
         Dim GUIDs_KorrekturElement As List(Of String)
-        Dim _App_objEdit As frmEditKorrekturElemente = Nothing
+        Dim _App_objEdit As DevEx.frmEditKorrekturElemente = Nothing
 
         GUIDs_KorrekturElement = GridGroupingControl.SelectedValuesList(GridGroupingControl.Column_DataBaseFieldName("GUID_KorrekturElement"))
         If GUIDs_KorrekturElement.Count = 0 Then Exit Sub
@@ -517,7 +517,7 @@ Public Class KorrekturElemente_List
         If Not _App.User.EditKorrekturItems Then
             Application.ShowMsgBox_Error("Sie besitzen keine Berechtigung für diese Aktion.")
         Else
-            _App_objEdit = New frmEditKorrekturElemente
+            _App_objEdit = New DevEx.frmEditKorrekturElemente
             With _App_objEdit
                 .Application = _App
                 .GUIDs_KorrekturElement = GUIDs_KorrekturElement
@@ -605,7 +605,7 @@ Public Class KorrekturElemente_List
             ' WhereClause must be set before Dataset is read below, because that read is what
             ' loads the rows. Undefined means no status filter.
             Select Case _Filter_ID_Status
-                Case BaseClasses.clsEnums.eKorrekturElementStatus.Undefined
+                Case CType(-1, BaseClasses.clsEnums.eKorrekturElementStatus)
                     KorrekturElementeList.WhereClause = ""
                 Case Else
                     KorrekturElementeList.WhereClause = "tblKorrekturElemente.ID_Status=" & CInt(_Filter_ID_Status)

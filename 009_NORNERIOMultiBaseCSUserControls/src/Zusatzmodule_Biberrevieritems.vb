@@ -176,23 +176,23 @@ Public Class Zusatzmodule_Biberrevieritems
         End With
 
         With _App.NetObjects.Controls
-            .AddToolStripMenuItem(_ContextMenu_DataGridView, cMenu_DataGrid_AddItem.ToString, "Neues Biberrevierdetail hinzufügen", cMenu_DataGrid_AddItem, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Plus__Green), "Neues Biberrevierdetail hinzufügen", 3, AddressOf Menu_Clicked, Keys.None)
+            .AddToolStripMenuItem(_ContextMenu_DataGridView, cMenu_DataGrid_AddItem.ToString, "Neues Biberrevierdetail hinzufügen", cMenu_DataGrid_AddItem, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Plus__Green), "Neues Biberrevierdetail hinzufügen", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
 
             .AddToolStripSeparator(_ContextMenu_DataGridView, "", Nothing)
-            .AddToolStripMenuItem(_ContextMenu_DataGridView, cMenu_DataGrid_Ort_Show.ToString, "Biberrevierdetail in Karte anzeigen", cMenu_DataGrid_Ort_Show, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.World__Map__Marker), "Ort in Karte anzeigen", 3, AddressOf Menu_Clicked, Keys.None)
-            .AddToolStripMenuItem(_ContextMenu_DataGridView, cMenu_DataGrid_EditItem.ToString, "Biberrevierdetail bearbeiten", cMenu_DataGrid_EditItem, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Symbol__Pen), "Öffnet den Dialog zum Bearbeiten des Biberrevierdetails.", 3, AddressOf Menu_Clicked, Keys.None)
-            .AddToolStripMenuItem(_ContextMenu_DataGridView, cMenu_DataGrid_Ort_Edit.ToString, "Biberrevierdetail (Ort) bearbeiten", cMenu_DataGrid_Ort_Edit, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Symbol__Pen), "Öffnet den Dialog zum Bearbeiten des Ortes.", 3, AddressOf Menu_Clicked, Keys.None)
-            .AddToolStripMenuItem(_ContextMenu_DataGridView, cMenu_DataGrid_Ort_Delete.ToString, "Biberrevierdetail löschen", cMenu_DataGrid_Ort_Delete, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.CleaningBin), "Löscht das Biberrevierdetail aus der Datenbank.", 3, AddressOf Menu_Clicked, Keys.None)
+            .AddToolStripMenuItem(_ContextMenu_DataGridView, cMenu_DataGrid_Ort_Show.ToString, "Biberrevierdetail in Karte anzeigen", cMenu_DataGrid_Ort_Show, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.World__Map__Marker), "Ort in Karte anzeigen", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
+            .AddToolStripMenuItem(_ContextMenu_DataGridView, cMenu_DataGrid_EditItem.ToString, "Biberrevierdetail bearbeiten", cMenu_DataGrid_EditItem, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Symbol__Pen), "Öffnet den Dialog zum Bearbeiten des Biberrevierdetails.", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
+            .AddToolStripMenuItem(_ContextMenu_DataGridView, cMenu_DataGrid_Ort_Edit.ToString, "Biberrevierdetail (Ort) bearbeiten", cMenu_DataGrid_Ort_Edit, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Symbol__Pen), "Öffnet den Dialog zum Bearbeiten des Ortes.", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
+            .AddToolStripMenuItem(_ContextMenu_DataGridView, cMenu_DataGrid_Ort_Delete.ToString, "Biberrevierdetail löschen", cMenu_DataGrid_Ort_Delete, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.CleaningBin), "Löscht das Biberrevierdetail aus der Datenbank.", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
 
             .AddToolStripSeparator(_ContextMenu_DataGridView, "", Nothing)
-            .AddToolStripMenuItem(_ContextMenu_DataGridView, cMenu_DataGrid_Ort_CopyGeometrie.ToString, "Geometrie kopieren", cMenu_DataGrid_Ort_CopyGeometrie, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Double__Page), "Geometrie kopieren", 1, AddressOf Menu_Clicked, Keys.None)
-            .AddToolStripMenuItem(_ContextMenu_DataGridView, cMenu_DataGrid_Ort_PasteGeometrie.ToString, "Geometrie einfügen", cMenu_DataGrid_Ort_PasteGeometrie, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Double__Page), "Geometrie einfügen", 1, AddressOf Menu_Clicked, Keys.None)
-            .AddToolStripMenuItem(_ContextMenu_DataGridView, cMenu_DataGrid_Ort_SetNewGeometrieByDigitalisieren.ToString, "Geometrie bearbeiten", cMenu_DataGrid_Ort_SetNewGeometrieByDigitalisieren, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Double__Page), "Geometrie digitalisieren", 3, AddressOf Menu_Clicked, Keys.None)
+            .AddToolStripMenuItem(_ContextMenu_DataGridView, cMenu_DataGrid_Ort_CopyGeometrie.ToString, "Geometrie kopieren", cMenu_DataGrid_Ort_CopyGeometrie, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Double__Page), "Geometrie kopieren", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+            .AddToolStripMenuItem(_ContextMenu_DataGridView, cMenu_DataGrid_Ort_PasteGeometrie.ToString, "Geometrie einfügen", cMenu_DataGrid_Ort_PasteGeometrie, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Double__Page), "Geometrie einfügen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+            .AddToolStripMenuItem(_ContextMenu_DataGridView, cMenu_DataGrid_Ort_SetNewGeometrieByDigitalisieren.ToString, "Geometrie bearbeiten", cMenu_DataGrid_Ort_SetNewGeometrieByDigitalisieren, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Double__Page), "Geometrie digitalisieren", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
 
             .AddToolStripSeparator(_ContextMenu_DataGridView, "", Nothing)
-            .AddToolStripMenuItem(_ContextMenu_DataGridView, cMenu_DataGrid_AddItem_Gefaehrdung.ToString, "Gefährdung hinzufügen", cMenu_DataGrid_AddItem_Gefaehrdung, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Plus__Orange), "Gefährdung zu diesem Biberrevierdetail hinzufügen", 1, AddressOf Menu_Clicked, Keys.None)
-            .AddToolStripMenuItem(_ContextMenu_DataGridView, cMenu_DataGrid_AddItem_Konflikte.ToString, "Konflikt hinzufügen", cMenu_DataGrid_AddItem_Konflikte, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Plus__Orange), "Konflikt zu diesem Biberrevierdetail hinzufügen", 1, AddressOf Menu_Clicked, Keys.None)
-            .AddToolStripMenuItem(_ContextMenu_DataGridView, cMenu_DataGrid_AddItem_Massnahmen.ToString, "Maßnahme hinzufügen", cMenu_DataGrid_AddItem_Massnahmen, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Plus__Orange), "Maßnahme zu diesem Biberrevierdetail hinzufügen", 1, AddressOf Menu_Clicked, Keys.None)
+            .AddToolStripMenuItem(_ContextMenu_DataGridView, cMenu_DataGrid_AddItem_Gefaehrdung.ToString, "Gefährdung hinzufügen", cMenu_DataGrid_AddItem_Gefaehrdung, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Plus__Orange), "Gefährdung zu diesem Biberrevierdetail hinzufügen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+            .AddToolStripMenuItem(_ContextMenu_DataGridView, cMenu_DataGrid_AddItem_Konflikte.ToString, "Konflikt hinzufügen", cMenu_DataGrid_AddItem_Konflikte, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Plus__Orange), "Konflikt zu diesem Biberrevierdetail hinzufügen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+            .AddToolStripMenuItem(_ContextMenu_DataGridView, cMenu_DataGrid_AddItem_Massnahmen.ToString, "Maßnahme hinzufügen", cMenu_DataGrid_AddItem_Massnahmen, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Plus__Orange), "Maßnahme zu diesem Biberrevierdetail hinzufügen", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
         End With
 
         GridGroupingControl.ContextMenuStrip = _ContextMenu_DataGridView
@@ -275,7 +275,7 @@ Public Class Zusatzmodule_Biberrevieritems
                 If GridGroupingControl.Table.SelectedRecords.Count = 1 Then
                     GUID_Ort = FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(0).Record.GetData.Item("GUID_Ort").ToString)
                     If GUID_Empty(GUID_Ort) = True Then Exit Sub
-                    RaiseEvent Journal_AddItem(GUID_Ort, clsEnums.eOrtJournalType.Gefaehrdung)
+                    RaiseEvent Journal_AddItem(GUID_Ort, clsEnums.eOrtJournalType.Gefaehrung)
                 End If
 
             Case cMenu_DataGrid_AddItem_Konflikte

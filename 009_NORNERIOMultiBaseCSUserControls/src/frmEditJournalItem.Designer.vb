@@ -169,7 +169,7 @@ Partial Class frmEditJournalItem
         Me.txtDetailTyp.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtDetailTyp.DataFilter = ""
         Me.txtDetailTyp.DataTable = Nothing
-        Me.txtDetailTyp.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.User
+        Me.txtDetailTyp.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtDetailTyp.DisplayMember = ""
         Me.txtDetailTyp.ExcludeSearchColumns = CType(resources.GetObject("txtDetailTyp.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtDetailTyp.InfoText = ""
@@ -214,7 +214,7 @@ Partial Class frmEditJournalItem
         Me.txtDetailTyp.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtDetailTyp.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtDetailTyp.Ticks = CType(0, Long)
-        Me.txtDetailTyp.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Text
+        Me.txtDetailTyp.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtDetailTyp.Value = ""
         Me.txtDetailTyp.ValueMember = ""
         Me.txtDetailTyp.VisibleColumns = CType(resources.GetObject("txtDetailTyp.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -227,7 +227,7 @@ Partial Class frmEditJournalItem
         Me.txtStatusMaßnahme.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtStatusMaßnahme.DataFilter = ""
         Me.txtStatusMaßnahme.DataTable = Nothing
-        Me.txtStatusMaßnahme.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.User
+        Me.txtStatusMaßnahme.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtStatusMaßnahme.DisplayMember = ""
         Me.txtStatusMaßnahme.ExcludeSearchColumns = CType(resources.GetObject("txtStatusMaßnahme.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtStatusMaßnahme.InfoText = ""
@@ -272,7 +272,7 @@ Partial Class frmEditJournalItem
         Me.txtStatusMaßnahme.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtStatusMaßnahme.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtStatusMaßnahme.Ticks = CType(0, Long)
-        Me.txtStatusMaßnahme.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Text
+        Me.txtStatusMaßnahme.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtStatusMaßnahme.Value = ""
         Me.txtStatusMaßnahme.ValueMember = ""
         Me.txtStatusMaßnahme.VisibleColumns = CType(resources.GetObject("txtStatusMaßnahme.VisibleColumns"), System.Collections.Generic.List(Of String))

@@ -9,7 +9,7 @@ Public Class frmEditJournalItem
 
     Private _GUID_GeometrieJournal As String = ""
     Private _GUID_Ort As String = ""
-    Private _ID_JournalTyp As eOrtJournalType = eOrtJournalType.Gefaehrdung
+    Private _ID_JournalTyp As eOrtJournalType = eOrtJournalType.Gefaehrung
     Private _OrtJournalData As BaseClasses.clsOrtJournalData
 
     ''' <summary>
@@ -155,7 +155,7 @@ Public Class frmEditJournalItem
     Private Sub RefreshDesign()
         ' Überschrift anpassen
         Select Case ID_JournalTyp
-            Case eOrtJournalType.Gefaehrdung : KryptonHeaderMain.Values.Heading = "Gefährdung"
+            Case eOrtJournalType.Gefaehrung : KryptonHeaderMain.Values.Heading = "Gefährdung"
             Case eOrtJournalType.Konflikt : KryptonHeaderMain.Values.Heading = "Konflikt"
             Case eOrtJournalType.Massnahme : KryptonHeaderMain.Values.Heading = "Maßnahme"
         End Select
@@ -367,45 +367,45 @@ Public Class frmEditJournalItem
 
         ' Kombodaten laden
         Fields.Clear()
-        Fields.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Status_Massnahme))
+        Fields.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Status_Maßnahme))
 
         With txtStatusMaßnahme
             .IsSorted = True
-            .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Status_Massnahme, True, 0, BaseClasses.clsEnums.eAddInType.Default, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Status_Massnahme), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Status_Massnahme), Fields)
+            .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Status_Maßnahme, True, 0, BaseClasses.clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Status_Maßnahme), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Status_Maßnahme), Fields)
             .Refresh()
         End With
 
         Select Case ID_JournalTyp
-            Case eOrtJournalType.Gefaehrdung
+            Case eOrtJournalType.Gefaehrung
                 Fields.Clear()
-                Fields.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Gefaehrdungs_Typ))
+                Fields.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Journal_Gefaehrdung))
 
                 With txtDetailTyp
                     .IsSorted = True
                     .ClearDataTable()
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Gefaehrdungs_Typ, True, 0, BaseClasses.clsEnums.eAddInType.Default, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Gefaehrdungs_Typ), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Gefaehrdungs_Typ), Fields)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Journal_Gefaehrdung, True, 0, BaseClasses.clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Journal_Gefaehrdung), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Journal_Gefaehrdung), Fields)
                     .Refresh()
                 End With
 
             Case eOrtJournalType.Konflikt
                 Fields.Clear()
-                Fields.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Konflikt_Typ))
+                Fields.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Journal_Konflikt))
 
                 With txtDetailTyp
                     .IsSorted = True
                     .ClearDataTable()
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Konflikt_Typ, True, 0, BaseClasses.clsEnums.eAddInType.Default, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Konflikt_Typ), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Konflikt_Typ), Fields)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Journal_Konflikt, True, 0, BaseClasses.clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Journal_Konflikt), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Journal_Konflikt), Fields)
                     .Refresh()
                 End With
 
             Case eOrtJournalType.Massnahme
                 Fields.Clear()
-                Fields.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Massnahmen_Typ))
+                Fields.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Journal_Massnahme))
 
                 With txtDetailTyp
                     .IsSorted = True
                     .ClearDataTable()
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Massnahmen_Typ, True, 0, BaseClasses.clsEnums.eAddInType.Default, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Massnahmen_Typ), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Massnahmen_Typ), Fields)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Journal_Massnahme, True, 0, BaseClasses.clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Journal_Massnahme), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Journal_Massnahme), Fields)
                     .Refresh()
                 End With
         End Select
@@ -432,13 +432,13 @@ Public Class frmEditJournalItem
             ' An empty GUID means the entry has not been stored yet.
             If OrtJournalData.GUID_GeometrieJournal.Trim = "" Then
                 Select Case ID_JournalTyp
-                    Case eOrtJournalType.Gefaehrdung : KryptonHeaderMain.Values.Heading = "Gefährdung hinzufügen"
+                    Case eOrtJournalType.Gefaehrung : KryptonHeaderMain.Values.Heading = "Gefährdung hinzufügen"
                     Case eOrtJournalType.Konflikt : KryptonHeaderMain.Values.Heading = "Konflikt hinzufügen"
                     Case eOrtJournalType.Massnahme : KryptonHeaderMain.Values.Heading = "Maßnahme hinzufügen"
                 End Select
             Else
                 Select Case ID_JournalTyp
-                    Case eOrtJournalType.Gefaehrdung : KryptonHeaderMain.Values.Heading = "Gefährdung bearbeiten"
+                    Case eOrtJournalType.Gefaehrung : KryptonHeaderMain.Values.Heading = "Gefährdung bearbeiten"
                     Case eOrtJournalType.Konflikt : KryptonHeaderMain.Values.Heading = "Konflikt bearbeiten"
                     Case eOrtJournalType.Massnahme : KryptonHeaderMain.Values.Heading = "Maßnahme bearbeiten"
                 End Select
@@ -450,7 +450,7 @@ Public Class frmEditJournalItem
             txtBeschreibung.Focus()
 
             Select Case ID_JournalTyp
-                Case eOrtJournalType.Gefaehrdung : KryptonHeaderMain.Values.Heading = "Gefährdung anzeigen"
+                Case eOrtJournalType.Gefaehrung : KryptonHeaderMain.Values.Heading = "Gefährdung anzeigen"
                 Case eOrtJournalType.Konflikt : KryptonHeaderMain.Values.Heading = "Konflikt anzeigen"
                 Case eOrtJournalType.Massnahme : KryptonHeaderMain.Values.Heading = "Maßnahme anzeigen"
             End Select

@@ -58,7 +58,7 @@ Partial Class frmEditKorrekturElement
         Me.txtStatus.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtStatus.DataFilter = ""
         Me.txtStatus.DataTable = Nothing
-        Me.txtStatus.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Combined
+        Me.txtStatus.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtStatus.DisplayMember = ""
         Me.txtStatus.ExcludeSearchColumns = CType(resources.GetObject("txtStatus.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtStatus.InfoText = ""
@@ -104,7 +104,7 @@ Partial Class frmEditKorrekturElement
         Me.txtStatus.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtStatus.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtStatus.Ticks = CType(0, Long)
-        Me.txtStatus.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.WithDataTable
+        Me.txtStatus.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtStatus.Value = ""
         Me.txtStatus.ValueMember = ""
         Me.txtStatus.VisibleColumns = CType(resources.GetObject("txtStatus.VisibleColumns"), System.Collections.Generic.List(Of String))

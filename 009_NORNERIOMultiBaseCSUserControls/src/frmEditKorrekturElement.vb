@@ -18,7 +18,7 @@ Public Class frmEditKorrekturElement
             ' In batch mode only the user group or the EditKorrekturItems flag is checked here.
             ' Locks and per-item rights are checked for each item in Store.
             If _GUIDs_Daten.Count + _GUIDs_Ort.Count > 0 Then
-                If (_App.User.UserGroup > BaseClasses.clsEnums.eUserGroup.AllesAnsehenMitBeobachtungen) Then
+                If (_App.User.UserGroup > BaseClasses.clsEnums.eUserGroup.Gast_1) Then
                     Return True
                 Else
                     Return _App.User.EditKorrekturItems
@@ -43,7 +43,7 @@ Public Class frmEditKorrekturElement
                             ' Rights on a record depend on its origin, so GUID_Herkunft is looked
                             ' up in tblDaten. A missing value becomes "".
                             Sec = Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Herkunft", "tblDaten", "GUID_Daten=" & Standard.Components.clsGlobalFunctions.FormatGUID(_KorrekturElement.GUID_Daten, _App.Database.OLEDBConnection, ",", True), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, False), "").ToString
-                            If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.Edit, _App.User.GetGUID_User(_KorrekturElement.GUID_Daten, BaseClasses.clsUser.eTableType.tblDaten), "", Sec) Then
+                            If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.eEdit, _App.User.GetGUID_User(_KorrekturElement.GUID_Daten, BaseClasses.clsUser.eTableType.Daten), "", Sec) Then
                                 Return True
                             Else
                                 Return _App.User.EditKorrekturItems
@@ -54,7 +54,7 @@ Public Class frmEditKorrekturElement
                             If _App.NetObjects.LockItems.Item_Locked(_KorrekturElement.GUID_Ort) Then
                                 Return False
                             Else
-                                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.EditPromptBuilder, _App.User.GetGUID_User(_KorrekturElement.GUID_Ort, BaseClasses.clsUser.eTableType.tblOrte), "", "") Then
+                                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.eEditOrt, _App.User.GetGUID_User(_KorrekturElement.GUID_Ort, BaseClasses.clsUser.eTableType.Orte), "", "") Then
                                     Return True
                                 Else
                                     Return _App.User.EditKorrekturItems
@@ -191,15 +191,15 @@ Public Class frmEditKorrekturElement
         txtKorrekturInfo.Scrollbars = ScrollBars.Vertical
 
         sVisibleColumns.Clear()
-        sVisibleColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBearbeitungsstatus))
+        sVisibleColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.KorrekturElementStatus))
 
         With txtStatus
-            .Type = Standard.Controls.FilterTextBox.eType.WithDataTable
+            .Type = Standard.Controls.FilterTextBox.eType.DropDownList
             .OwnerForm = Me.ParentForm
 
             ' The status choices come from the shared tblBearbeitungsstatus dataset. Only its
             ' display column is visible.
-            DirectCast(txtStatus, Standard.Controls.FilterTextBox).AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBearbeitungsstatus, False, 0, BaseClasses.clsEnums.eAddInType.All, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBearbeitungsstatus), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.tblBearbeitungsstatus), sVisibleColumns)
+            DirectCast(txtStatus, Standard.Controls.FilterTextBox).AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.KorrekturElementStatus, False, 0, BaseClasses.clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.KorrekturElementStatus), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.KorrekturElementStatus), sVisibleColumns)
 
             .IsShowAllIfOnlyOneLeft = True
 
@@ -250,7 +250,7 @@ Public Class frmEditKorrekturElement
 
             ' ID_Owner 0 means no owner. Otherwise the name comes from the in-memory user list.
             If _KorrekturElement.ID_Owner > 0 Then
-                txtEigentuemer.Value = _App.NetObjects.MemoryData.GetValue(BaseClasses.clsMemoryData.eMemoryDataType.User, _KorrekturElement.ID_Owner.ToString, BaseClasses.clsEnums.eSprache.SW_User)
+                txtEigentuemer.Value = _App.NetObjects.MemoryData.GetValue(BaseClasses.clsMemoryData.eMemoryDataType.Bearbeiter, _KorrekturElement.ID_Owner.ToString, BaseClasses.clsEnums.eSprache.Original)
             Else
                 txtEigentuemer.Value = "- kein Eigentümer -"
             End If
@@ -323,7 +323,7 @@ Public Class frmEditKorrekturElement
                 Return False
             Else
                 Sec = Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Herkunft", "tblDaten", "GUID_Daten=" & Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Daten, _App.Database.OLEDBConnection, ",", True), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, False), "").ToString
-                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.Edit, _App.User.GetGUID_User(GUID_Daten, BaseClasses.clsUser.eTableType.tblDaten), "", Sec) Then
+                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.eEdit, _App.User.GetGUID_User(GUID_Daten, BaseClasses.clsUser.eTableType.Daten), "", Sec) Then
                     Return True
                 Else
                     Return _App.User.EditKorrekturItems
@@ -338,7 +338,7 @@ Public Class frmEditKorrekturElement
             If _App.NetObjects.LockItems.Item_Locked(GUID_Ort) Then
                 Return False
             Else
-                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.EditPromptBuilder, _App.User.GetGUID_User(GUID_Ort, BaseClasses.clsUser.eTableType.tblOrte), "", "") Then
+                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.eEditOrt, _App.User.GetGUID_User(GUID_Ort, BaseClasses.clsUser.eTableType.Orte), "", "") Then
                     Return True
                 Else
                     Return _App.User.EditKorrekturItems

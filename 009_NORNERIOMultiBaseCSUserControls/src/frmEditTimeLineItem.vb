@@ -117,7 +117,7 @@ Public Class frmEditTimeLineItem
 
         With cboTimeLineTyp
             .IsSorted = True
-            .SetDataSource(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.clsOrtTimeLineTyp), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.clsOrtTimeLineTyp), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.clsOrtTimeLineTyp))
+            .SetDataSource(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.TimeLineTypen), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.TimeLineTypen), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.TimeLineTypen))
             .Value = intID_TimeLineTyp
             .AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.SuggestAppend
         End With

@@ -46,6 +46,7 @@ Public Class EingabeStyle
         Datum = 5
         File = Textbox
         EMail = Textbox
+        Numeric = DropDown
     End Enum
 
     ''' <summary>

@@ -26,6 +26,14 @@ Public Class FilterBar
         SQL_Update = 2
         SQL_Insert = 3
         SQL_Delete = 4
+        Show
+        Copy
+        Paste
+        Cut
+        View
+        Recordset
+        Scalar
+        NonQuery
     End Enum
 
 #End Region
@@ -415,6 +423,7 @@ Public Class FilterBar
     Public Enum eContextChoiseType
         Unknown = 0
         Column = 1
+        QueryCommand
     End Enum
 
     Private Structure udtContextPromptItem

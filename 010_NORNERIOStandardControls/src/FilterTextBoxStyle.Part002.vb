@@ -17,6 +17,7 @@ Partial Public Class FilterTextBoxStyle
     Public Enum eDataTableModus As Integer
         NotSet = 0
         Filter = 1
+        AlwaysWithAllRecords = 2
     End Enum
 
     Public Property DataTableModus As eDataTableModus

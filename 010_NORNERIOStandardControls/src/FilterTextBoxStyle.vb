@@ -1675,5 +1675,6 @@ Partial Public Class FilterTextBoxStyle
         DropDownList = 2
         Entry = 3
         Normal = 4
+        NotSortableFilterListWithTextField = DropDownList
     End Enum
 End Class

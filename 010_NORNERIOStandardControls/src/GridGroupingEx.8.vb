@@ -66,12 +66,14 @@ Partial Public Class GridGroupingEx
         MicrosoftSansSerif = 1
         SegoeUI = 2
         Calibri = 3
+        [Default] = 0
     End Enum
 
     Public Enum eListItemSize As Integer
         Small = 1
         Medium = 2
         Large = 3
+        [Default] = 0
     End Enum
 
 #End Region

@@ -1,4 +1,4 @@
-Imports NetTopologySuite.Geometries
+﻿Imports NetTopologySuite.Geometries
 
 ''' <summary>
 ''' The feature set under its German name: Sachdaten is the attribute table, Hinzufuegen adds a
@@ -19,6 +19,60 @@ Partial Public Class Vektorsatz
         Features.Add(oObjekt)
         Return oObjekt
     End Function
+
+    Public ReadOnly Property Geometrieart As Geometrieart
+        Get
+            Return CType(FeatureType, Geometrieart)
+        End Get
+    End Property
+
+    Public ReadOnly Property AnzahlZeilen As Integer
+        Get
+            Return Features.Count
+        End Get
+    End Property
+
+    Public ReadOnly Property Ausdehnung As DotSpatial.Data.Extent
+        Get
+            Return Extent
+        End Get
+    End Property
+
+    Public ReadOnly Property Objekte As List(Of Vektorobjekt)
+        Get
+            Return Features.OfType(Of Vektorobjekt)().ToList()
+        End Get
+    End Property
+
+    Public Sub AusdehnungNeuRechnen()
+        UpdateExtent()
+    End Sub
+
+    Public Function GetColumns() As DataColumn()
+        Return DataTable.Columns.Cast(Of DataColumn)().ToArray()
+    End Function
+
+    Public Sub SachdatenLaden()
+        FillAttributes()
+    End Sub
+
+    Public Sub Schliessen()
+        Close()
+    End Sub
+
+    ''' <summary>
+    ''' A shapefile read through DotSpatial becomes a Vektorsatz with the same columns, rows, geometries and projection.
+    ''' </summary>
+    Public Shared Widening Operator CType(Quelle As DotSpatial.Data.Shapefile) As Vektorsatz
+        If Quelle Is Nothing Then Return Nothing
+        Dim oSatz As New Vektorsatz With {.FeatureType = Quelle.FeatureType, .Projection = Quelle.Projection, .Filename = Quelle.Filename, .Name = Quelle.Name}
+        oSatz.DataTable = Quelle.DataTable.Clone()
+        For Each f As DotSpatial.Data.IFeature In Quelle.Features
+            Dim oObjekt As Vektorobjekt = oSatz.Hinzufuegen(f.Geometry)
+            If f.DataRow IsNot Nothing Then oObjekt.DataRow.ItemArray = f.DataRow.ItemArray
+        Next
+        Return oSatz
+    End Operator
 
 End Class
 

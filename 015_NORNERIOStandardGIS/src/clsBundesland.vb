@@ -6,7 +6,7 @@ Imports NORNERIO.Standard.BaseClasses.Enums
 ''' The repository holds no state boundaries, so a state is described by its bounding rectangle in
 ''' WGS84; TK25 sheets and LAEA cells are those that touch that rectangle.
 ''' </summary>
-Public Class clsBundesland
+Partial Public Class clsBundesland
 
     ''' <summary>xMin, yMin, xMax, yMax in WGS84 (longitude/latitude).</summary>
     Private Shared ReadOnly _Bounds As New Dictionary(Of eBundeslaender, Double()) From {

@@ -88,10 +88,13 @@ Partial Public Class clsCoordinateSystem
             Return _ExtentExtended
         End Get
     End Property
-    Public ReadOnly Property EPSG As Integer
+    Public Property EPSG As Integer
         Get
             Return _EPSG
         End Get
+        Set(value As Integer)
+            If Not FromEPSG(value) Then ClearAll()
+        End Set
     End Property
     Public ReadOnly Property ESRIString As String
         Get

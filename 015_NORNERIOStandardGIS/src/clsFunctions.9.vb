@@ -97,6 +97,7 @@ Partial Public Class clsFunctions
         DoubleField = 2
         ''' <remarks>Zeichenkette</remarks>
         StringField = 3
+        Nichts = 0
     End Enum
 
 #End Region

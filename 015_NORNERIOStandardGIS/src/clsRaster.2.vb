@@ -602,7 +602,7 @@ Partial Public Class clsRaster
         If _RasterFeaturesPROJ4.Trim = "" Then Return Nothing
 
         ' Features are added with a Feature as geometry, so the polygon sits one level deeper.
-        _Feature = TryCast(Feature.BasicGeometry, DotSpatial.Data.Feature)
+        _Feature = TryCast(Feature, DotSpatial.Data.Feature)
         _Polygon = TryCast(_Feature.BasicGeometry, Polygon)
 
         _Clockwise = clsFunctions.IsClockwise(_Polygon)

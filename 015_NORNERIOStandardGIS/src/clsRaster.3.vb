@@ -178,7 +178,7 @@ Partial Public Class clsRaster
 
                     For t = 0 To _RasterFeatures.Features.Count - 1
 
-                        Dim oGeometry As IGeometry = _RasterFeatures.Features(t).ToShape.ToGeometry
+                        Dim oGeometry As Geometry = _RasterFeatures.Features(t).ToShape.ToGeometry
                         Dim oPolygon As Geometry = oGeometry
 
                         ' If either side is EPSG 3035, each geometry is projected on its own
@@ -289,7 +289,7 @@ Partial Public Class clsRaster
 
                             For Each TileNumberX As Integer In oListRaster
 
-                                Dim oGeometry As IGeometry = oSHPFeaturesItem.ChildPolygon(TileNumberX)
+                                Dim oGeometry As Geometry = oSHPFeaturesItem.ChildPolygon(TileNumberX)
                                 Dim oPolygon As Geometry = oGeometry
 
                                 If (Reprojected = True AndAlso (oPRJSBSfromOpen.EPSG = 3035 Or oPRJSBStoOpen.EPSG = 3035)) Then

@@ -9,7 +9,7 @@ Imports NORNERIO.Standard.BaseClasses
 ''' SetArea holt das Kartenbild per GetMap, GetFeatureInfoData fragt einen Bildpunkt per GetFeatureInfo ab.
 ''' Gespeichert wird er als .mwsx-Datei (XML) oder als Zeile von tblConfigWMS.
 ''' </summary>
-Public Class clsWMSService
+Partial Public Class clsWMSService
 
     Public Enum eLayerType
         None = 0
@@ -371,6 +371,7 @@ Public Class clsWMSService
     Public Sub FromFile(FileName As String)
         Dim oDoc As New Xml.XmlDocument
         oDoc.Load(FileName)
+        ConfigFile = FileName
         Dim oRoot As Xml.XmlNode = oDoc.DocumentElement
         Dim V = Function(sName As String) As String
                     Dim n As Xml.XmlNode = oRoot.SelectSingleNode(sName)

@@ -16,6 +16,13 @@ Public Enum eFundpunkte
     <Description("Sachsen-Grün")> I_Sachsen_Green = 2001
     <Description("Schwarz")> J_Black = 1201
     <Description("Violett")> K_Dark_Violett = 1701
+    <Description("unbestimmt")> Unbestimmt = 0
+    <Description("Grau (dunkel)")> Fundpunkt_unbestimmt = 1301
+    <Description("Grau (hell)")> Zeitraum_0 = 1801
+    <Description("Rot (dunkel)")> Zeitraum_1 = 1601
+    <Description("Orange")> Zeitraum_2 = 1501
+    <Description("Grün")> Zeitraum_3 = 1401
+    <Description("Blau (dunkel)")> Zeitraum_4 = 1001
 End Enum
 
 ''' <summary>
@@ -34,6 +41,15 @@ Public Enum eFundpunkteSize
     <Description("28 Pixel")> Size_28 = 8
     <Description("32 Pixel")> Size_32 = 9
     <Description("36 Pixel")> Size_36 = 10
+    <Description("unbestimmt")> unbestimmt = -1
+    <Description("10 Pixel")> Wert1 = 1
+    <Description("12 Pixel")> Wert2 = 2
+    <Description("14 Pixel")> Wert3 = 3
+    <Description("16 Pixel")> Wert4 = 4
+    <Description("18 Pixel")> Wert5 = 5
+    <Description("24 Pixel")> Wert7 = 7
+    <Description("28 Pixel")> Wert8 = 8
+    <Description("32 Pixel")> Wert9 = 9
 End Enum
 
 ''' <summary>

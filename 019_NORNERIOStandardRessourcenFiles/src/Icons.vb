@@ -20,6 +20,7 @@ Public Enum eTortendiagrammColor As Integer
 
 #End Region ' Methods
 
+	<Description("Neutral")> Neutral = 5001
 End Enum
 
 Public Enum eTortendiagramm As Integer

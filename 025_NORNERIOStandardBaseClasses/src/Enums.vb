@@ -266,6 +266,7 @@ Partial Public Class Enums
         ''' </summary>
         eDBF = 9
         SQLAnywhere = 10 : MSDataService = 11 : Firebird2_1_ODBC = 12 : ADO_Netz = 13 : CompactMDB = 14 : OleDB = 15 : ODBC = 16
+        dbmsCalamares = 17
     End Enum
 
     ''' <summary>

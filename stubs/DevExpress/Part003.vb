@@ -113,3 +113,22 @@ Namespace DevExpress.XtraEditors
         End Property
     End Class
 End Namespace
+
+Namespace DevExpress.XtraLayout
+    Partial Public Class BaseLayoutItem
+        Public ReadOnly Property Y As Integer
+            Get
+                Return Location.Y
+            End Get
+        End Property
+    End Class
+End Namespace
+
+Namespace DevExpress.XtraEditors
+    Partial Public Class CheckEdit
+        ''' <summary>The size the check box with its caption needs.</summary>
+        Public Function CalcBestSize() As Size
+            Return _Box.GetPreferredSize(Size.Empty)
+        End Function
+    End Class
+End Namespace

@@ -511,3 +511,14 @@ Namespace DevExpress.XtraLayout
         Public Property CaptionImageVisible As Boolean = True
     End Class
 End Namespace
+
+Namespace DevExpress.XtraEditors
+    ''' <summary>Designers bracket the list box with BeginInit/EndInit.</summary>
+    Partial Public Class ListBoxControl
+        Implements System.ComponentModel.ISupportInitialize
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
+    End Class
+End Namespace

@@ -309,6 +309,15 @@ Namespace DevExpress.XtraGrid
             BackgroundColor = SystemColors.Window
         End Sub
 
+        ''' <summary>The screen's dots per inch (Mono's Control has no DeviceDpi).</summary>
+        Public Shadows ReadOnly Property DeviceDpi As Integer
+            Get
+                Using g As Graphics = CreateGraphics()
+                    Return CInt(g.DpiX)
+                End Using
+            End Get
+        End Property
+
         Public Property MainView As BaseView
             Get
                 Return _MainView

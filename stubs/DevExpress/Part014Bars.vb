@@ -41,7 +41,7 @@ Namespace DevExpress.XtraBars
         Public ReadOnly Property Key As Keys
     End Class
 
-    Public Class BarItemLinkCollection
+    Partial Public Class BarItemLinkCollection
         Inherits System.Collections.ObjectModel.Collection(Of BarItemLink)
 
         ''' <summary>Links the item here and returns its link.</summary>

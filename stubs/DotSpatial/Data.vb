@@ -232,7 +232,7 @@ Namespace DotSpatial.Data
     End Class
 
     ''' <summary>The features of a set; adding one also adds its attribute row to the set's table.</summary>
-    Public Class FeatureList
+    Partial Public Class FeatureList
         Inherits System.Collections.ObjectModel.Collection(Of IFeature)
 
         Private ReadOnly _parent As FeatureSet
@@ -503,7 +503,8 @@ Namespace DotSpatial.Data
                 Next
             End If
             For Each rf In read
-                Dim f As New Feature(rf.Geometry)
+                ' A one-part polygon shape is a Polygon (NetTopologySuite reads every polygon shape as MultiPolygon).
+                Dim f As New Feature(If(TypeOf rf.Geometry Is MultiPolygon AndAlso rf.Geometry.NumGeometries = 1, rf.Geometry.GetGeometryN(0), rf.Geometry))
                 If FeatureType = FeatureType.Unspecified Then FeatureType = f.FeatureType
                 _features.Add(f)
                 If rf.Attributes IsNot Nothing Then

@@ -8,13 +8,12 @@ Imports NORNERIO.Standard.WebTile.Projektion
 
 Namespace NORNERIO.Standard.WebTile.Provider
 
-    ''' <summary>A map service: its identity, tile grid, zoom range and how to fetch one tile.</summary>
+    ''' <summary>A map service: its identity, tile grid, zoom range and how to fetch one tile. It is a GMapProvider, so the map control takes it as its MapProvider.</summary>
     Public MustInherit Class WebTileProvider
+        Inherits Global.GMap.NET.MapProviders.GMapProvider
         Private ReadOnly _Kennung As Guid
         Private ReadOnly _Name As String
         Private ReadOnly _Projektion As Projektion.Projektion
-        Private _MinZoom As Integer
-        Private _MaxZoom As Integer = 18
 
         Protected Sub New()
             Me.New(Guid.Empty, "", MercatorProjektion.Instanz)
@@ -24,7 +23,14 @@ Namespace NORNERIO.Standard.WebTile.Provider
             _Kennung = kennung
             _Name = If(name, "")
             _Projektion = If(projektion, MercatorProjektion.Instanz)
+            SetzeZoomstufen(0, 18)
         End Sub
+
+        Public Overrides ReadOnly Property Id As Guid
+            Get
+                Return Kennung
+            End Get
+        End Property
 
         Public Overridable ReadOnly Property Kennung As Guid
             Get
@@ -39,7 +45,7 @@ Namespace NORNERIO.Standard.WebTile.Provider
             End Get
         End Property
 
-        Public Overridable ReadOnly Property Name As String
+        Public Overrides ReadOnly Property Name As String
             Get
                 Return _Name
             End Get
@@ -57,15 +63,15 @@ Namespace NORNERIO.Standard.WebTile.Provider
             End Get
         End Property
 
-        Public Overridable ReadOnly Property MinZoom As Integer
+        Public Overridable Shadows ReadOnly Property MinZoom As Integer
             Get
-                Return _MinZoom
+                Return MyBase.MinZoom
             End Get
         End Property
 
-        Public Overridable ReadOnly Property MaxZoom As Integer
+        Public Overridable Shadows ReadOnly Property MaxZoom As Integer
             Get
-                Return _MaxZoom
+                Return MyBase.MaxZoom.GetValueOrDefault(18)
             End Get
         End Property
 
@@ -83,13 +89,12 @@ Namespace NORNERIO.Standard.WebTile.Provider
             End Get
         End Property
 
-        Public Property Copyright As String = ""
         Public Property Zugang As Zugangsdaten
 
         ''' <summary>A number for the service, taken from its key (as a tile store key).</summary>
         Public ReadOnly Property Nummer As Integer
             Get
-                Return Math.Abs(Kennung.GetHashCode())
+                Return DbId
             End Get
         End Property
 
@@ -98,8 +103,8 @@ Namespace NORNERIO.Standard.WebTile.Provider
         Public Property LetzterAbrufVerweigert As Boolean
 
         Public Sub SetzeZoomstufen(minZoom As Integer, maxZoom As Integer)
-            _MinZoom = minZoom
-            _MaxZoom = maxZoom
+            MyBase.MinZoom = minZoom
+            MyBase.MaxZoom = maxZoom
         End Sub
 
         ''' <summary>The URL of one tile ("" when the service has none).</summary>

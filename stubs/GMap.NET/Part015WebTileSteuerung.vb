@@ -618,6 +618,7 @@ Namespace NORNERIO.Standard.WebTile.Steuerung
                 If value Is _Dienst Then Return
                 _Dienst = value
                 If value IsNot Nothing Then
+                    MapProvider = value
                     MinZoom = value.MinZoom
                     MaxZoom = Math.Max(value.MinZoom, value.MaxZoom)
                     If Zoom < MinZoom Then Zoom = MinZoom

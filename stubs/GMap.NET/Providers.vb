@@ -70,12 +70,6 @@ Namespace GMap.NET.MapProviders
     Public MustInherit Class GMapProvider
         Public Shared WebProxy As Global.System.Net.IWebProxy
         Public Shared Property RefererUrl As String = ""
-        Private Shared ReadOnly _all As New List(Of GMapProvider)
-
-        Protected Sub New()
-            _all.Add(Me)
-        End Sub
-
         Public MustOverride ReadOnly Property Id As Guid
         Public MustOverride ReadOnly Property Name As String
         Public Overridable ReadOnly Property Projection As Projections.MercatorProjection = New Projections.MercatorProjection()

@@ -97,6 +97,11 @@ Namespace ComponentFactory.Krypton.Toolkit
     ''' <summary>A thin divider bar between docked panels; style settings are stored only.</summary>
     Public Class KryptonSeparator
         Inherits Splitter
+        Implements System.ComponentModel.ISupportInitialize
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
         Public Property SeparatorStyle As SeparatorStyle = SeparatorStyle.LowProfile
         Public Property DrawMoveIndicator As Boolean = True
         Public Property Orientation As Orientation
@@ -108,6 +113,20 @@ Namespace ComponentFactory.Krypton.Toolkit
                 If value = Orientation.Vertical AndAlso (Dock = DockStyle.Top OrElse Dock = DockStyle.Bottom) Then Dock = DockStyle.Left
             End Set
         End Property
+    End Class
+
+    Partial Public Class KryptonSplitterPanel
+        Private _AsPanel As KryptonPanel
+        ''' <summary>Designer code casts a split side to KryptonPanel to set its look; the look is kept on one panel per side.</summary>
+        Public Shared Widening Operator CType(p As KryptonSplitterPanel) As KryptonPanel
+            If p._AsPanel Is Nothing Then p._AsPanel = New KryptonPanel With {.PanelBackStyle = p.PanelBackStyle}
+            Return p._AsPanel
+        End Operator
+    End Class
+
+    ''' <summary>A date picker with Krypton looks.</summary>
+    Public Class KryptonDateTimePicker
+        Inherits DateTimePicker
     End Class
 
 End Namespace

@@ -112,7 +112,7 @@ Namespace ComponentFactory.Krypton.Toolkit
     End Class
 
     ''' <summary>A GroupBox whose caption is Text; the content goes into Panel.</summary>
-    Public Class KryptonGroupBox
+    Partial Public Class KryptonGroupBox
         Inherits GroupBox
         Implements System.ComponentModel.ISupportInitialize
         Public ReadOnly Property Panel As New KryptonPanel With {.Dock = DockStyle.Fill}

@@ -1,4 +1,4 @@
-' Stand-in for System.Data.SqlServerCe, written from this repository's callers: the engine (SQL Server Compact) does not run on this machine, so a connection cannot be opened; the ADO.NET objects themselves work (parameters, commands, adapters, builders).
+' Stand-in for System.Data.SqlServerCe, written from this repository's callers: SQL Server Compact does not run on this machine, so the database file is stored with SQLite (System.Data.SQLite) behind these classes; the few SQL Server Compact dialect bits the callers send are translated.
 Imports System.Collections.Generic
 Imports System.Data
 Imports System.Data.Common
@@ -15,7 +15,7 @@ Namespace System.Data.SqlServerCe
     Public Class SqlCeConnection
         Inherits DbConnection
         Private _ConnectionString As String = ""
-        Private _State As ConnectionState = ConnectionState.Closed
+        Friend Inner As Global.System.Data.SQLite.SQLiteConnection
 
         Public Sub New()
         End Sub
@@ -54,22 +54,30 @@ Namespace System.Data.SqlServerCe
         End Property
         Public Overrides ReadOnly Property ServerVersion As String
             Get
-                Throw New InvalidOperationException("The connection is not open.")
+                If State <> ConnectionState.Open Then Throw New InvalidOperationException("The connection is not open.")
+                Return Inner.ServerVersion
             End Get
         End Property
         Public Overrides ReadOnly Property State As ConnectionState
             Get
-                Return _State
+                Return If(Inner Is Nothing, ConnectionState.Closed, Inner.State)
             End Get
         End Property
         Public Overrides Sub ChangeDatabase(databaseName As String)
             Throw New InvalidOperationException("The connection is not open.")
         End Sub
         Public Overrides Sub Close()
-            _State = ConnectionState.Closed
+            If Inner IsNot Nothing Then Inner.Close()
         End Sub
         Public Overrides Sub Open()
-            Throw New SqlCeException("SQL Server Compact is not available on this machine; the connection '" & DataSource & "' cannot be opened.")
+            If State = ConnectionState.Open Then Return
+            If Not IO.File.Exists(DataSource) Then Throw New SqlCeException("The database file cannot be found. [ Data Source = " & DataSource & " ]")
+            Inner = New Global.System.Data.SQLite.SQLiteConnection("Data Source=" & DataSource & ";DateTimeFormat=InvariantCulture")
+            Inner.Open()
+        End Sub
+        Protected Overrides Sub Dispose(disposing As Boolean)
+            If disposing AndAlso Inner IsNot Nothing Then Inner.Dispose()
+            MyBase.Dispose(disposing)
         End Sub
         Public Shadows Function BeginTransaction() As SqlCeTransaction
             Return CType(MyBase.BeginTransaction(), SqlCeTransaction)
@@ -78,8 +86,8 @@ Namespace System.Data.SqlServerCe
             Return CType(MyBase.BeginTransaction(level), SqlCeTransaction)
         End Function
         Protected Overrides Function BeginDbTransaction(isolationLevel As IsolationLevel) As DbTransaction
-            If _State <> ConnectionState.Open Then Throw New InvalidOperationException("The connection is not open.")
-            Return New SqlCeTransaction(Me, isolationLevel)
+            If State <> ConnectionState.Open Then Throw New InvalidOperationException("The connection is not open.")
+            Return New SqlCeTransaction(Me, isolationLevel) With {.Inner = Inner.BeginTransaction()}
         End Function
         Public Shadows Function CreateCommand() As SqlCeCommand
             Return New SqlCeCommand() With {.Connection = Me}
@@ -93,6 +101,7 @@ Namespace System.Data.SqlServerCe
         Inherits DbTransaction
         Private ReadOnly _Connection As SqlCeConnection
         Private ReadOnly _Level As IsolationLevel
+        Friend Inner As Global.System.Data.SQLite.SQLiteTransaction
         Friend Sub New(connection As SqlCeConnection, level As IsolationLevel)
             _Connection = connection
             _Level = level
@@ -113,10 +122,10 @@ Namespace System.Data.SqlServerCe
             End Get
         End Property
         Public Overrides Sub Commit()
-            Throw New InvalidOperationException("The connection is not open.")
+            Inner.Commit()
         End Sub
         Public Overrides Sub Rollback()
-            Throw New InvalidOperationException("The connection is not open.")
+            Inner.Rollback()
         End Sub
     End Class
 
@@ -317,17 +326,39 @@ Namespace System.Data.SqlServerCe
                 Throw New InvalidOperationException("ExecuteNonQuery requires an open and available Connection.")
             End If
         End Sub
-        Protected Overrides Function ExecuteDbDataReader(behavior As CommandBehavior) As DbDataReader
+        ''' <summary>The same command for SQLite: text translated, transaction and parameters handed on.</summary>
+        Friend Function Build() As Global.System.Data.SQLite.SQLiteCommand
             EnsureOpen()
-            Return Nothing
+            Dim c As New Global.System.Data.SQLite.SQLiteCommand(Translate(CommandText), _Connection.Inner) With {.CommandTimeout = CommandTimeout}
+            If _Transaction IsNot Nothing Then c.Transaction = _Transaction.Inner
+            For Each p As SqlCeParameter In _Parameters
+                Dim name As String = p.ParameterName
+                If name <> "" AndAlso "@:$".IndexOf(name(0)) < 0 Then name = "@" & name
+                Dim sp As New Global.System.Data.SQLite.SQLiteParameter(name) With {.Value = If(p.Value, DBNull.Value)}
+                If p.DbType = DbType.Binary Then sp.DbType = DbType.Binary
+                c.Parameters.Add(sp)
+            Next
+            Return c
+        End Function
+        ''' <summary>SQL Server Compact dialect the callers send that SQLite lacks: TOP (n) and INFORMATION_SCHEMA.TABLES.</summary>
+        Friend Shared Function Translate(sql As String) As String
+            Dim s As String = Text.RegularExpressions.Regex.Replace(If(sql, "").Trim().TrimEnd(";"c), "INFORMATION_SCHEMA\.TABLES", "(SELECT name AS TABLE_NAME, 'TABLE' AS TABLE_TYPE FROM sqlite_master WHERE type='table')", Text.RegularExpressions.RegexOptions.IgnoreCase)
+            Dim m As Text.RegularExpressions.Match = Text.RegularExpressions.Regex.Match(s, "^SELECT\s+TOP\s*\(?\s*(\d+)\s*\)?\s+", Text.RegularExpressions.RegexOptions.IgnoreCase)
+            If m.Success Then s = "SELECT " & s.Substring(m.Length) & " LIMIT " & m.Groups(1).Value
+            Return s
+        End Function
+        Protected Overrides Function ExecuteDbDataReader(behavior As CommandBehavior) As DbDataReader
+            Return Build().ExecuteReader(behavior)
         End Function
         Public Overrides Function ExecuteNonQuery() As Integer
-            EnsureOpen()
-            Return 0
+            Using c As Global.System.Data.SQLite.SQLiteCommand = Build()
+                Return c.ExecuteNonQuery()
+            End Using
         End Function
         Public Overrides Function ExecuteScalar() As Object
-            EnsureOpen()
-            Return Nothing
+            Using c As Global.System.Data.SQLite.SQLiteCommand = Build()
+                Return c.ExecuteScalar()
+            End Using
         End Function
         Public Overrides Sub Prepare()
             EnsureOpen()

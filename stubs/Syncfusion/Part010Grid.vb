@@ -80,7 +80,7 @@ Namespace Syncfusion.Grouping
         End Function
     End Class
 
-    Public Class RecordsInTableCollection
+    Partial Public Class RecordsInTableCollection
         Inherits List(Of Record)
         Public Shadows Function GetEnumerator() As RecordsInTableCollectionEnumerator
             Return New RecordsInTableCollectionEnumerator(Me)
@@ -135,7 +135,7 @@ Namespace Syncfusion.Grouping
     End Class
 
     ''' <summary>The records of the table: all, or those the filters let through.</summary>
-    Public Class Table
+    Partial Public Class Table
         Private ReadOnly _Grid As GridGroupingControl
         Friend Sub New(grid As GridGroupingControl)
             _Grid = grid
@@ -475,6 +475,12 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
         GroupCaptionCell
         FilterBarCell
         GroupBottomCaptionCell
+        RecordPreviewCell
+        AlternateRecordPreviewCell
+        RecordRowHeaderCell
+        AlternateRecordRowHeaderCell
+        TableSummaryCell
+        NestedTableSummaryCell
     End Enum
 
     Public Class GridRecord
@@ -655,7 +661,7 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
         Public Property AllowDragColumns As Boolean = True
     End Class
 
-    Public Class GridTopLevelGroupOptionsStyleInfo
+    Partial Public Class GridTopLevelGroupOptionsStyleInfo
         Public Property ShowFilterBar As Boolean
         Public Property ShowCaption As Boolean = True
         Public Property ShowAddNewRecordBeforeDetails As Boolean
@@ -996,7 +1002,7 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
         End Sub
     End Class
 
-    Public Class GridTableCellStyleInfoIdentity
+    Partial Public Class GridTableCellStyleInfoIdentity
         Friend Sub New(type As GridTableCellType, column As GridColumnDescriptor, record As Record)
             TableCellType = type : Me.Column = column : DisplayElement = New DisplayElementInfo(record)
         End Sub
@@ -1020,10 +1026,6 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
         Public ReadOnly Property TableCellIdentity As GridTableCellStyleInfoIdentity
         Public ReadOnly Property Style As GridStyleInfo
         Public Property Handled As Boolean
-    End Class
-
-    Public Class SelectedRecordsChangedEventArgs
-        Inherits EventArgs
     End Class
 
     Public Class GridCellClickEventArgs

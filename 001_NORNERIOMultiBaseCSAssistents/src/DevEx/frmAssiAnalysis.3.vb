@@ -231,7 +231,7 @@ Partial Public Class frmAssiAnalysis
 
 
       ' This message is shown even when ShowMsg is False.
-      If _ShapeFile.Geometrieart <> Geometrieart.GA_Polygon Then
+      If _ShapeFile.Geometrieart <> Geometrieart.Flaeche Then
         clsTaskDialog.ZeigeMeldung(Nothing, "Keine Polygon-Shape-Datei", "Die angegebene Shape-Datei ist keine Polygon-Shape-Datei.", cApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
         _ShapeFile = Nothing
         txtShapeFile.Value = ""

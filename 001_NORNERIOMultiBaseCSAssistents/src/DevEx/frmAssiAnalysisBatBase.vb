@@ -476,12 +476,12 @@ Public Class frmAssiAnalysisBatBase
                     ' The checks run in order: the file exists, it opens, it is a polygon shape,
                     ' it has a reference system, and it has the chosen region field. The first
                     ' failure shows its message and stops.
-                    Using tmpShape = GIS.clsFunctions.OpenShapeFile(tmpShapeFile)
+                    Using tmpShape As GIS.Vektorsatz = GIS.clsFunctions.OpenShapeFile(tmpShapeFile)
                         If tmpShape Is Nothing Then
                             clsTaskDialog.ZeigeMeldung(Nothing, "Shape-Datei nicht geöffnet", "Die Shape-Datei konnte nicht geöffnet werden.", cApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
                             Return False
                         Else
-                            If tmpShape.Geometrieart <> GIS.Geometrieart.ePolygon Then
+                            If tmpShape.Geometrieart <> GIS.Geometrieart.Flaeche Then
                                 clsTaskDialog.ZeigeMeldung(Nothing, "Keine Polygon-Shape-Datei", "Die angegebene Shape-Datei ist keine Polygon-Shape-Datei.", cApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
                                 Return False
                             Else
@@ -748,7 +748,7 @@ Public Class frmAssiAnalysisBatBase
                 If tmpShape Is Nothing Then
                     Exit Sub
                 Else
-                    If tmpShape.Geometrieart <> GIS.Geometrieart.ePolygon Then
+                    If tmpShape.Geometrieart <> GIS.Geometrieart.Flaeche Then
                         Me.lblShapeHinweis.Text = "Die angegebene Shape-Datei ist keine Polygon-Shape-Datei."
                     Else
                         tmpRS.FromESRIPRJFile(Me.txtShapeFile.Value)

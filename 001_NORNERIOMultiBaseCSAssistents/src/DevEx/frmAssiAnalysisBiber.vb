@@ -18,7 +18,7 @@ Public Class frmAssiAnalysisBiber
 
 #Region "Private Variables"
 
-    Private _AnalysisType As BaseClasses.clsEnums.eAnalysisType = BaseClasses.clsEnums.eAnalysisType.Biber_Analyse_Liste
+    Private _AnalysisType As BaseClasses.clsEnums.eAnalysisType = BaseClasses.clsEnums.eAnalysisType.Biberbestandserfassung
     Private _App As BaseClasses.clsApplication = Nothing
 
 #End Region
@@ -119,7 +119,7 @@ Public Class frmAssiAnalysisBiber
 
             ' Only this type links Page_Jahr to Page_Shape. Every other type, including the
             ' default Biber_Analyse_Liste, takes the Else branch.
-            Case BaseClasses.clsEnums.eAnalysisType.Biber_Analyse
+            Case BaseClasses.clsEnums.eAnalysisType.Biberrevierliste
 
                 WizardControl.FolgeseiteSetzen(Page_Jahr, Page_Shape)
                 Page_Jahr.AllowNext = True
@@ -194,7 +194,7 @@ Public Class frmAssiAnalysisBiber
                 Try
 
                     ' Shape-Datei prüfen.
-                    If VS.Geometrieart <> GIS.Geometrieart.Polygon Then
+                    If VS.Geometrieart <> GIS.Geometrieart.Flaeche Then
 
                         clsTaskDialog.ZeigeMeldung(Nothing, "Keine Polygon-Shape-Datei", "Die angegebene Shape-Datei ist keine Polygon-Shape-Datei.", cApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
                         Return False
@@ -341,7 +341,7 @@ Public Class frmAssiAnalysisBiber
             VSatz = GIS.clsFunctions.OpenShapeFile(txtShapeFile.Value)
             If VSatz Is Nothing Then Exit Sub
 
-            If VSatz.Geometrieart <> GIS.Geometrieart.Polygon Then
+            If VSatz.Geometrieart <> GIS.Geometrieart.Flaeche Then
 
                 ' The read-only reference-system box also shows the status text when a file is
                 ' rejected.

@@ -97,7 +97,7 @@ Public Class frmAssiAnalysisWolf
             ' Values other than Wolf and WolfNachweis are ignored, and the current type stays.
             Select Case value
                 Case clsEnums.eAnalysisType.Wolf,
-                    clsEnums.eAnalysisType.WolfNachweis
+                    clsEnums.eAnalysisType.WolfNachweisarten
                     _AnalysisType = value
                 Case Else
                     Exit Property
@@ -226,7 +226,7 @@ Public Class frmAssiAnalysisWolf
             ' holds the selection.
             .Items.Clear()
             For Each idt As Integer In IDs_Territorium
-                strText = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Territorienbezeichnung, CStr(idt), clsEnums.eSprache.Deutsch)
+                strText = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Territorienbezeichnung, CStr(idt), clsEnums.eSprache.German)
 
                 Dim oItem As New ListItem(strText)
                 ' The ID is kept in Tag because the list is sorted by text afterwards, so an
@@ -370,13 +370,13 @@ Public Class frmAssiAnalysisWolf
             Me.Cursor = Cursors.WaitCursor
 
             ' List-Columns
-            Spalten.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Territorium))
+            Spalten.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Territorium_Wolf))
 
             ' Liste aufbauen
             Application.DoEvents()
             _App.NetObjects.Functions.SetStyle_ListSearch(frmSuche, _App)
             With frmSuche
-                .Datatable = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Territorium, False, 0, clsEnums.eAddInType.None, "", "")
+                .Datatable = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Territorium_Wolf, False, 0, clsEnums.eAddInType.Unbekannt, "", "")
                 .IndexColumn = "ID_URef"
                 .HeaderTitle = "Verfügbare Territorien"
                 .Text = "Territorien auswählen"

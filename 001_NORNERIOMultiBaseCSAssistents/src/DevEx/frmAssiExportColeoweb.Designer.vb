@@ -207,7 +207,7 @@ Partial Class frmAssiExportColeoweb
         Me.cboStoreLoginData.Name = "cboStoreLoginData"
         Me.cboStoreLoginData.SelectOnFocus = True
         Me.cboStoreLoginData.AllowedChars = ""
-        Me.cboStoreLoginData.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.[Boolean]
+        Me.cboStoreLoginData.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
         Me.cboStoreLoginData.Size = New System.Drawing.Size(438, 20)
         Me.cboStoreLoginData.TabIndex = 2
         '

@@ -103,7 +103,7 @@ Namespace DevEx
       Me.txtAusgabePfad.AccessibleName = "Ausgabeverzeichnis"
       Me.txtAusgabePfad.AccessibleRole = System.Windows.Forms.AccessibleRole.Text
       Me.txtAusgabePfad.AllowedChars = ""
-      Me.txtAusgabePfad.DialogType = NORNERIO.Standard.Controls.DevEx.EingabeFileDialog.eDialogType.FolderBroseDialog
+      Me.txtAusgabePfad.DialogType = NORNERIO.Standard.Controls.DevEx.EingabeFileDialog.eDialogType.FolderBrowserDialog
       Me.txtAusgabePfad.FileDialog_FileFilter = "Alle Dateien|*.*"
       Me.txtAusgabePfad.FileDialog_FilterIndex = 1
       Me.txtAusgabePfad.FileDialog_FolderBrowserDescription = "Bitte wählen Sie ein Verzeichnis aus."

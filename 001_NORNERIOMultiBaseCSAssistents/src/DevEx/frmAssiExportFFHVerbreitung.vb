@@ -50,7 +50,7 @@ Public Class frmAssiExportFFHVerbreitung
     Public ReadOnly Property Bundesland As eBundeslaender
         Get
             If Not clsGlobalFunctions.IsNumber(cboBundesland.Bundesland) Then
-                Return eBundeslaender.keines
+                Return eBundeslaender.None
             Else
                 Return cboBundesland.Bundesland
             End If
@@ -89,7 +89,7 @@ Public Class frmAssiExportFFHVerbreitung
     Private Sub WizardControl_Finish(sender As Object, e As EventArgs) Handles WizardControl.Finish
         ' Settings are saved only after this check passes, so a blocked or cancelled finish keeps
         ' the previously stored values.
-        If Bundesland = eBundeslaender.keines Then
+        If Bundesland = eBundeslaender.None Then
             clsTaskDialog.ZeigeMeldung(Nothing, "Kein Bundesland ausgewählt", "Bitte wählen Sie ein Bundesland.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
             Exit Sub
         End If

@@ -21,14 +21,14 @@ Partial Public Class frmAssiExportHabidesPlus
     ''' Each ID list keeps insertion order and holds no duplicates, because AddListItem only adds
     ''' IDs that are not yet present.
     ''' </summary>
-    Private ReadOnly _IDs_Art As New List(Of Integer)
-    Private ReadOnly _IDs_Regionen As New List(Of Integer)
-    Private ReadOnly _IDs_Grund As New List(Of Integer)
-    Private ReadOnly _IDs_Begruendung As New List(Of Integer)
-    Private ReadOnly _IDs_Taetigkeit As New List(Of Integer)
-    Private ReadOnly _IDs_WeitereTaetigkeit As New List(Of Integer)
-    Private ReadOnly _IDs_Methoden As New List(Of Integer)
-    Private ReadOnly _IDs_Befoerderungsmittel As New List(Of Integer)
+    Private _IDs_Art As New List(Of Integer)
+    Private _IDs_Regionen As New List(Of Integer)
+    Private _IDs_Grund As New List(Of Integer)
+    Private _IDs_Begruendung As New List(Of Integer)
+    Private _IDs_Taetigkeit As New List(Of Integer)
+    Private _IDs_WeitereTaetigkeit As New List(Of Integer)
+    Private _IDs_Methoden As New List(Of Integer)
+    Private _IDs_Befoerderungsmittel As New List(Of Integer)
 
 
     Public Sub New(Application As clsApplication)
@@ -112,7 +112,7 @@ Partial Public Class frmAssiExportHabidesPlus
         ' Pending window messages are processed before the possibly slow species search starts.
         System.Windows.Forms.Application.DoEvents()
         Select Case CInt(aTag)
-            Case cMenu_AddNew_Amphibien : AddSpecies(eKategorie.Amphibien)
+            Case cMenu_AddNew_Amphibien : AddSpecies(eKategorie.Amphibien_Reptilien)
             Case cMenu_AddNew_Fische : AddSpecies(eKategorie.Fische)
             Case cMenu_AddNew_Saeugetiere : AddSpecies(eKategorie.Saeugetiere)
             Case cMenu_AddNew_Voegel : AddSpecies(eKategorie.Voegel)
@@ -132,14 +132,14 @@ Partial Public Class frmAssiExportHabidesPlus
 
         ' The search form is created once and kept in _App.Objects, so later calls and other
         ' callers reuse the same instance.
-        If Not _App.Objects.Exists(clsApplication_Objects.eObjects.eSearchArt) Then
+        If Not _App.Objects.Exists(clsApplication_Objects.eObjects.SearchArt) Then
             frmSearch = New frmSearchArt(_App)
 
-            _App.Objects.AddObject(clsApplication_Objects.eObjects.eSearchArt, frmSearch)
+            _App.Objects.AddObject(clsApplication_Objects.eObjects.SearchArt, frmSearch)
         End If
         ' The form is always fetched from _App.Objects, so a new instance and a reused one go
         ' through the same path.
-        frmSearch = CType(_App.Objects.GetObject(clsApplication_Objects.eObjects.eSearchArt), frmSearchArt)
+        frmSearch = CType(_App.Objects.GetObject(clsApplication_Objects.eObjects.SearchArt), frmSearchArt)
 
         ' Every filter setting is written on each call because a reused instance still carries the
         ' settings of its previous caller.

@@ -19,7 +19,7 @@ Namespace DevEx
             Me.Cursor = Cursors.WaitCursor
             ' DoEvents lets the wait cursor paint before the loop blocks the UI thread. Any other
             ' queued events may also run here, before the lists are rebuilt.
-            Application.DoEvents()
+            System.Windows.Forms.Application.DoEvents()
 
             Dim Item As Standard.Controls.DevEx.ListItem
 
@@ -40,7 +40,7 @@ Namespace DevEx
                 Case eListType.Region
                     lstRegionen.Items.Clear()
                     For Each _ID As Integer In _IDs_Regionen
-                        Item = New Standard.Controls.DevEx.ListItem(_App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Collections_BeiTrap_Regionen_List, _ID, clsEnums.eSprache.Deutsch))
+                        Item = New Standard.Controls.DevEx.ListItem(_App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Collections_BeiTrap_Regionen_List, _ID, clsEnums.eSprache.German))
                         Item.Tag = _ID
                         lstRegionen.Items.Add(Item)
                     Next
@@ -48,7 +48,7 @@ Namespace DevEx
                 Case eListType.Grund
                     lstGrund.Items.Clear()
                     For Each _ID As Integer In _IDs_Grund
-                        Item = New Standard.Controls.DevEx.ListItem(_App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Collections_BeiTrap_Regionen_List, _ID, clsEnums.eSprache.Deutsch))
+                        Item = New Standard.Controls.DevEx.ListItem(_App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Collections_BeiTrap_Regionen_List, _ID, clsEnums.eSprache.German))
                         Item.Tag = _ID
                         lstGrund.Items.Add(Item)
                     Next
@@ -56,7 +56,7 @@ Namespace DevEx
                 Case eListType.Begruendung
                     lstBegruendung.Items.Clear()
                     For Each _ID As Integer In _IDs_Begruendung
-                        Item = New Standard.Controls.DevEx.ListItem(_App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Collections_BeiTrap_Regionen_List, _ID, clsEnums.eSprache.Deutsch))
+                        Item = New Standard.Controls.DevEx.ListItem(_App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Collections_BeiTrap_Regionen_List, _ID, clsEnums.eSprache.German))
                         Item.Tag = _ID
                         lstBegruendung.Items.Add(Item)
                     Next
@@ -64,7 +64,7 @@ Namespace DevEx
                 Case eListType.Taetigkeit
                     lstTaetigkeiten.Items.Clear()
                     For Each _ID As Integer In _IDs_Taetigkeit
-                        Item = New Standard.Controls.DevEx.ListItem(_App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Collections_BeiTrap_Regionen_List, _ID, clsEnums.eSprache.Deutsch))
+                        Item = New Standard.Controls.DevEx.ListItem(_App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Collections_BeiTrap_Regionen_List, _ID, clsEnums.eSprache.German))
                         Item.Tag = _ID
                         lstTaetigkeiten.Items.Add(Item)
                     Next
@@ -72,7 +72,7 @@ Namespace DevEx
                 Case eListType.WeitereTaetigkeit
                     lstWeitereTaetigkeiten.Items.Clear()
                     For Each _ID As Integer In _IDs_WeitereTaetigkeit
-                        Item = New Standard.Controls.DevEx.ListItem(_App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Collections_BeiTrap_Regionen_List, _ID, clsEnums.eSprache.Deutsch))
+                        Item = New Standard.Controls.DevEx.ListItem(_App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Collections_BeiTrap_Regionen_List, _ID, clsEnums.eSprache.German))
                         Item.Tag = _ID
                         lstWeitereTaetigkeiten.Items.Add(Item)
                     Next
@@ -80,7 +80,7 @@ Namespace DevEx
                 Case eListType.Befoerderungsmittel
                     lstBefoerderungsmittel.Items.Clear()
                     For Each _ID As Integer In _IDs_Befoerderungsmittel
-                        Item = New Standard.Controls.DevEx.ListItem(_App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Collections_BeiTrap_Regionen_List, _ID, clsEnums.eSprache.Deutsch))
+                        Item = New Standard.Controls.DevEx.ListItem(_App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Collections_BeiTrap_Regionen_List, _ID, clsEnums.eSprache.German))
                         Item.Tag = _ID
                         lstBefoerderungsmittel.Items.Add(Item)
                     Next
@@ -88,7 +88,7 @@ Namespace DevEx
                 Case eListType.Methoden
                     lstMethoden.Items.Clear()
                     For Each _ID As Integer In _IDs_Methoden
-                        Item = New Standard.Controls.DevEx.ListItem(_App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Collections_BeiTrap_Regionen_List, _ID, clsEnums.eSprache.Deutsch))
+                        Item = New Standard.Controls.DevEx.ListItem(_App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Collections_BeiTrap_Regionen_List, _ID, clsEnums.eSprache.German))
                         Item.Tag = _ID
                         lstMethoden.Items.Add(Item)
                     Next
@@ -99,7 +99,7 @@ Namespace DevEx
             ' The normal cursor is restored only when the switch completes. DoEvents then repaints
             ' it at once.
             Me.Cursor = Cursors.Default
-            Application.DoEvents()
+            System.Windows.Forms.Application.DoEvents()
 
         End Sub
 
@@ -384,18 +384,18 @@ Namespace DevEx
             Using frm As New Standard.Components.Forms.DevEx.frmListSearch("", "")
                 _App.NetObjects.Functions.SetStyle_ListSearch(frm, _App)
                 With frm
-                    .SortedColumn = _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Regionen)
+                    .SortedColumn = _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.HabidesRegionen)
                     ' The region table feeds the search dialog. IndexColumn is the value member,
                     ' so SelectedValues returns value-member entries, not display text.
-                    .Datatable = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Regionen, False, 0, clsEnums.eAddInType.None, "", "")
-                    .IndexColumn = _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Regionen)
+                    .Datatable = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.HabidesRegionen, False, 0, clsEnums.eAddInType.Unbekannt, "", "")
+                    .IndexColumn = _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.HabidesRegionen)
                     .HeaderTitle = "Regionen auswählen"
                     .Text = "Region hinzufügen"
                     .ShowIndexColumn = False
                     .VisibleColumns.Clear()
-                    .VisibleColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Regionen))
+                    .VisibleColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.HabidesRegionen))
                     .ColumnCaptions.Clear()
-                    .ColumnCaptions.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Regionen), "Region")
+                    .ColumnCaptions.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.HabidesRegionen), "Region")
                     ' Several regions can be picked in one pass.
                     .MultiSelect = True
                 End With
@@ -436,16 +436,16 @@ Namespace DevEx
             Using frm As New Standard.Components.Forms.DevEx.frmListSearch("", "")
                 _App.NetObjects.Functions.SetStyle_ListSearch(frm, _App)
                 With frm
-                    .SortedColumn = _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Derogation_Gruende)
-                    .Datatable = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Derogation_Gruende, False, 0, clsEnums.eAddInType.None, "", "")
-                    .IndexColumn = _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Derogation_Gruende)
+                    .SortedColumn = _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.HabidesGrundAusnahmeregelung)
+                    .Datatable = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.HabidesGrundAusnahmeregelung, False, 0, clsEnums.eAddInType.Unbekannt, "", "")
+                    .IndexColumn = _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.HabidesGrundAusnahmeregelung)
                     .HeaderTitle = "Gründe auswählen"
                     .Text = "Grund hinzufügen"
                     .ShowIndexColumn = False
                     .VisibleColumns.Clear()
-                    .VisibleColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Derogation_Gruende))
+                    .VisibleColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.HabidesGrundAusnahmeregelung))
                     .ColumnCaptions.Clear()
-                    .ColumnCaptions.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Derogation_Gruende), "Grund")
+                    .ColumnCaptions.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.HabidesGrundAusnahmeregelung), "Grund")
                     .MultiSelect = True
                 End With
 
@@ -483,16 +483,16 @@ Namespace DevEx
             Using frm As New Standard.Components.Forms.DevEx.frmListSearch("", "")
                 _App.NetObjects.Functions.SetStyle_ListSearch(frm, _App)
                 With frm
-                    .SortedColumn = _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Derogation_Rechtsbegruendung)
-                    .Datatable = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Derogation_Rechtsbegruendung, False, 0, clsEnums.eAddInType.None, "", "")
-                    .IndexColumn = _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Derogation_Rechtsbegruendung)
+                    .SortedColumn = _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.HabidesRechtsgrundlage)
+                    .Datatable = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.HabidesRechtsgrundlage, False, 0, clsEnums.eAddInType.Unbekannt, "", "")
+                    .IndexColumn = _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.HabidesRechtsgrundlage)
                     .HeaderTitle = "Rechtliche Begründungen auswählen"
                     .Text = "Rechtliche Begründung hinzufügen"
                     .ShowIndexColumn = False
                     .VisibleColumns.Clear()
-                    .VisibleColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Derogation_Rechtsbegruendung))
+                    .VisibleColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.HabidesRechtsgrundlage))
                     .ColumnCaptions.Clear()
-                    .ColumnCaptions.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Derogation_Rechtsbegruendung), "Rechtliche Begründung")
+                    .ColumnCaptions.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.HabidesRechtsgrundlage), "Rechtliche Begründung")
                     .MultiSelect = True
                 End With
 

@@ -16,18 +16,18 @@ Partial Class frmAssiExportHabidesPlus
         Using search As New Standard.Components.Forms.DevEx.frmListSearch("", "")
             _app.NetObjects.Functions.SetStyle_ListSearch(search, _app)
             With search
-                .SortedColumn = _app.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Befoerderungsmittel)
-                .Datatable = _app.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Befoerderungsmittel, False, 0, clsEnums.eAddInType.None, "", "")
+                .SortedColumn = _app.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.HabidesBeförderungsarten)
+                .Datatable = _app.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.HabidesBeförderungsarten, False, 0, clsEnums.eAddInType.Unbekannt, "", "")
                 ' The value column is set as the index column and hidden below. Only the display
                 ' column is shown, captioned and sorted on.
-                .IndexColumn = _app.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Befoerderungsmittel)
+                .IndexColumn = _app.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.HabidesBeförderungsarten)
                 .HeaderTitle = "Beförderungsmittel auswählen"
                 .Text = "Beförderungsmittel hinzufügen"
                 .ShowIndexColumn = False
                 .VisibleColumns.Clear()
-                .VisibleColumns.Add(_app.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Befoerderungsmittel))
+                .VisibleColumns.Add(_app.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.HabidesBeförderungsarten))
                 .ColumnCaptions.Clear()
-                .ColumnCaptions.Add(_app.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Befoerderungsmittel), "Beförderungsmittel")
+                .ColumnCaptions.Add(_app.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.HabidesBeförderungsarten), "Beförderungsmittel")
                 .MultiSelect = True
             End With
             If search.ShowDialog(Me) = DialogResult.OK Then
@@ -55,16 +55,16 @@ Partial Class frmAssiExportHabidesPlus
         Using search As New Standard.Components.Forms.DevEx.frmListSearch("", "")
             _app.NetObjects.Functions.SetStyle_ListSearch(search, _app)
             With search
-                .SortedColumn = _app.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Methoden)
-                .Datatable = _app.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Methoden, False, 0, clsEnums.eAddInType.None, "", "")
-                .IndexColumn = _app.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Methoden)
+                .SortedColumn = _app.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.HabidesAnordnungOderMethode)
+                .Datatable = _app.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.HabidesAnordnungOderMethode, False, 0, clsEnums.eAddInType.Unbekannt, "", "")
+                .IndexColumn = _app.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.HabidesAnordnungOderMethode)
                 .HeaderTitle = "Methoden auswählen"
                 .Text = "Methode hinzufügen"
                 .ShowIndexColumn = False
                 .VisibleColumns.Clear()
-                .VisibleColumns.Add(_app.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Methoden))
+                .VisibleColumns.Add(_app.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.HabidesAnordnungOderMethode))
                 .ColumnCaptions.Clear()
-                .ColumnCaptions.Add(_app.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Methoden), "Mittel, Vereinbarung oder Methode")
+                .ColumnCaptions.Add(_app.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.HabidesAnordnungOderMethode), "Mittel, Vereinbarung oder Methode")
                 .MultiSelect = True
             End With
             If search.ShowDialog(Me) = DialogResult.OK Then
@@ -90,16 +90,16 @@ Partial Class frmAssiExportHabidesPlus
         Using search As New Standard.Components.Forms.DevEx.frmListSearch("", "")
             _app.NetObjects.Functions.SetStyle_ListSearch(search, _app)
             With search
-                .SortedColumn = _app.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Taetigkeit)
-                .Datatable = _app.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Taetigkeit, False, 0, clsEnums.eAddInType.None, "", "")
-                .IndexColumn = _app.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Taetigkeit)
+                .SortedColumn = _app.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.HabidesTaetigkeit)
+                .Datatable = _app.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.HabidesTaetigkeit, False, 0, clsEnums.eAddInType.Unbekannt, "", "")
+                .IndexColumn = _app.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.HabidesTaetigkeit)
                 .HeaderTitle = "Tätigkeit auswählen"
                 .Text = "Wichtigste Tätigkeit hinzufügen"
                 .ShowIndexColumn = False
                 .VisibleColumns.Clear()
-                .VisibleColumns.Add(_app.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Taetigkeit))
+                .VisibleColumns.Add(_app.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.HabidesTaetigkeit))
                 .ColumnCaptions.Clear()
-                .ColumnCaptions.Add(_app.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Taetigkeit), "Tätigkeit")
+                .ColumnCaptions.Add(_app.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.HabidesTaetigkeit), "Tätigkeit")
                 .MultiSelect = True
             End With
             If search.ShowDialog(Me) = DialogResult.OK Then
@@ -124,19 +124,19 @@ Partial Class frmAssiExportHabidesPlus
         Using search As New Standard.Components.Forms.DevEx.frmListSearch("", "")
             _app.NetObjects.Functions.SetStyle_ListSearch(search, _app)
             With search
-                .SortedColumn = _app.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Taetigkeit)
+                .SortedColumn = _app.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.HabidesTaetigkeit)
                 ' This reads the same Taetigkeit lookup as TaetigkeitHinzufuegen. Only the target
                 ' list differs, so main and further activities are picked from one table and share
                 ' its IDs.
-                .Datatable = _app.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Taetigkeit, False, 0, clsEnums.eAddInType.None, "", "")
-                .IndexColumn = _app.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Taetigkeit)
+                .Datatable = _app.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.HabidesTaetigkeit, False, 0, clsEnums.eAddInType.Unbekannt, "", "")
+                .IndexColumn = _app.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.HabidesTaetigkeit)
                 .HeaderTitle = "Tätigkeiten auswählen"
                 .Text = "Weitere Tätigkeit hinzufügen"
                 .ShowIndexColumn = False
                 .VisibleColumns.Clear()
-                .VisibleColumns.Add(_app.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Taetigkeit))
+                .VisibleColumns.Add(_app.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.HabidesTaetigkeit))
                 .ColumnCaptions.Clear()
-                .ColumnCaptions.Add(_app.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Taetigkeit), "Tätigkeit")
+                .ColumnCaptions.Add(_app.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.HabidesTaetigkeit), "Tätigkeit")
                 .MultiSelect = True
             End With
             If search.ShowDialog(Me) = DialogResult.OK Then

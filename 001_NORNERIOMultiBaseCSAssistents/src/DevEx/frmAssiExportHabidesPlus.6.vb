@@ -19,67 +19,6 @@ Partial Public Class frmAssiExportHabidesPlus
         Befoerderungsmittel = 8
     End Enum
 #Region "Properties"
-
-    Public Property Filename As String
-    ''' <summary>
-    ''' The ID lists stay Nothing until LoadFromRegistry assigns them. After that they are never
-    ''' Nothing, because StringToIDList always returns a new list.
-    ''' </summary>
-    Public Property IDs_Art As List(Of Integer)
-    Public Property IDs_Regionen As List(Of Integer)
-    Public Property IDs_Grund As List(Of Integer)
-    Public Property IDs_WeitereTaetigkeit As List(Of Integer)
-    Public Property IDs_Methoden As List(Of Integer)
-    Public Property IDs_Befoerderungsmittel As List(Of Integer)
-    Public Property IDs_Begruendung As List(Of Integer)
-    Public Property IDs_Taetigkeit As List(Of Integer)
-    Public Property Referenznummer As String
-    Public Property ReferenznummerUser As String
-    Public Property Behoerde As String
-    ''' <summary>
-    ''' Nothing means no validity date was stored or the stored text was not a date.
-    ''' </summary>
-    Public Property GueltigVon As Date?
-    Public Property GueltigBis As Date?
-    Public Property UserID As String
-    Public Property AllBirdSpecies As Boolean
-    Public Property IsSensible As Boolean
-    Public Property Lagebeschreibung As String
-    Public Property RechtlicheBegruendung As String
-    Public Property AnforderungGeringeBegrenzteAnzahl As String
-    Public Property AnforderungAnwendungSelektiv As String
-    Public Property AnforderungUeberwachteBedingungen As String
-
-    Public Property TaetigkeitWeitereAngaben As String
-    Public Property MethodeWeiteres As String
-
-    Public Property AnzahlRealAndere As String
-    Public Property AnzahlRealNoValues As Boolean
-    Public Property AnzahlRealBegruendung As String
-    Public Property AnzahlRealBrutstaetten As Integer
-    Public Property AnzahlRealEier As Integer
-    Public Property AnzahlRealIndividuen As Integer
-    Public Property AnzahlRealNester As Integer
-    Public Property AnzahlRealRastplaetze As Integer
-
-    Public Property AnzahlMaxAndere As String
-    Public Property AnzahlMaxNoValues As Boolean
-    Public Property AnzahlMaxBegruendung As String
-    Public Property AnzahlMaxBrutstaetten As Integer
-    Public Property AnzahlMaxEier As Integer
-    Public Property AnzahlMaxIndividuen As Integer
-    Public Property AnzahlMaxNester As Integer
-    Public Property AnzahlMaxRastplaetze As Integer
-
-    Public Property ChecksBernerAbkommen As Boolean
-    Public Property ChecksVSRL As Boolean
-    Public Property ChecksKeineAlternative As Boolean
-    Public Property ChecksNichtSchaedlich As String
-    Public Property ChecksAlternativen As String
-    Public Property Bemerkungen As String
-    Public Property Kontrollen As String
-
-
 #End Region
 
     Private Sub LoadFromRegistry()

@@ -234,7 +234,7 @@ Partial Public Class frmAssiHerausgabe
 
         ' Only polygon shape files can serve as a spatial filter; the file is closed before
         ' rejecting it.
-        If ShapeFile.Geometrieart <> Geometrieart.Polygon Then
+        If ShapeFile.Geometrieart <> Geometrieart.Flaeche Then
             ShapeFile.Schliessen()
             Cursor = Cursors.Default
             Return False

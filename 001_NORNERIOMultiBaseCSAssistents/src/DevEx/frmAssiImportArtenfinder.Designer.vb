@@ -411,7 +411,7 @@ Partial Class frmAssiImportArtenfinder
         txtHerkunft.SelectOnFocus = True
         txtHerkunft.Size = New Size(396, 21)
         txtHerkunft.TabIndex = 0
-        txtHerkunft.Type = Standard.Controls.DevEx.FilterTextBox.eType.Combo
+        txtHerkunft.Type = Standard.Controls.DevEx.FilterTextBox.eType.DropDownList
         ' 
         ' chkChangedBeobachtungen
         ' 

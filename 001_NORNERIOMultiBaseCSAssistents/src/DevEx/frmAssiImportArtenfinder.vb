@@ -148,37 +148,37 @@ Public Class frmAssiImportArtenfinder
 
             ' The table is rebuilt when it does not exist yet or the dataset changed since the
             ' Ticks stored below. Otherwise only its values are cleared and refilled.
-            If txtHerkunft.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.GPS_Herkunft, txtHerkunft.Ticks) Then
+            If txtHerkunft.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.Herkunft, txtHerkunft.Ticks) Then
                 sEntries.Clear()
-                sEntries.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.GPS_Herkunft))
+                sEntries.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Herkunft))
 
                 With txtHerkunft
-                    .Type = FilterTextBox.eType.ComboFilter
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.GPS_Herkunft, True, 0, clsEnums.eAddInType.None, "", ""),
-                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.GPS_Herkunft),
-                                  _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.GPS_Herkunft),
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Herkunft, True, 0, clsEnums.eAddInType.Unbekannt, "", ""),
+                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Herkunft),
+                                  _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Herkunft),
                                   sEntries)
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtHerkunft.DataTable, clsComboBoxDatasets.eComboDatasetTyp.GPS_Herkunft)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtHerkunft.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Herkunft)
             End If
 
             ' A stored GUID missing from the list is added so the saved origin can still be shown.
-            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtHerkunft.DataTable, clsComboBoxDatasets.eComboDatasetTyp.GPS_Herkunft, sValue) = False Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtHerkunft.DataTable, clsComboBoxDatasets.eComboDatasetTyp.GPS_Herkunft, sValue)
+            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtHerkunft.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Herkunft, sValue) = False Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtHerkunft.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Herkunft, sValue)
             End If
 
             ' If the value could not be added, the empty GUID is used instead of a value the combo
             ' cannot show.
-            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtHerkunft.DataTable, clsComboBoxDatasets.eComboDatasetTyp.GPS_Herkunft, sValue) = False Then
+            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtHerkunft.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Herkunft, sValue) = False Then
                 sValue = clsGlobalFunctions.FormatGUID_Std(Guid.Empty.ToString)
             End If
 
             If txtHerkunft.MustRefresh Then txtHerkunft.Refresh()
             txtHerkunft.Value = sValue
             ' Storing the dataset ticks lets the next call tell whether the table must be rebuilt.
-            txtHerkunft.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(clsComboBoxDatasets.eComboDatasetTyp.GPS_Herkunft)
+            txtHerkunft.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(clsComboBoxDatasets.eComboDatasetTyp.Herkunft)
         End If
     End Sub
 

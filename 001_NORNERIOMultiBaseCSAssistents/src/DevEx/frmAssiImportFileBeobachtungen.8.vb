@@ -29,7 +29,6 @@ Partial Public Class frmAssiImportFileBeobachtungen
 
     'Für die Ausgabe des Fortschritts
 
-    Public Property Application As BaseClasses.clsApplication
 
 #End Region
 

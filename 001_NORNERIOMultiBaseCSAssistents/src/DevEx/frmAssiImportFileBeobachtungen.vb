@@ -51,9 +51,6 @@ Partial Public Class frmAssiImportFileBeobachtungen
 #End Region
 
 #Region "Property"
-    Private Property FieldMapping As Dictionary(Of String, clsImportTargetField)
-    Private Property ValueMapping As Dictionary(Of String, String)
-    Private Property Application As clsApplication
 
 #End Region
 

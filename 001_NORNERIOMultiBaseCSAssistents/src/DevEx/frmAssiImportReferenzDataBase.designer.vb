@@ -109,7 +109,7 @@ Partial Class frmAssiImportReferenzDataBase
         txtImportFile.AccessibleName = "Quelldatei"
         txtImportFile.AccessibleRole = AccessibleRole.Text
         txtImportFile.AllowedChars = ""
-        txtImportFile.DialogType = NORNERIO.Standard.Controls.DevEx.EingabeFileDialog.eDialogType.OeffnenDialog
+        txtImportFile.DialogType = NORNERIO.Standard.Controls.DevEx.EingabeFileDialog.eDialogType.OpenFileDialog
         txtImportFile.FileDialog_FileFilter = "Alle unterstützten Dateien|*.accdb;*.mdb;*.xlsx;*.ods"
         txtImportFile.FileDialog_FilterIndex = 1
         txtImportFile.Location = New Point(178, 38)
@@ -130,7 +130,7 @@ Partial Class frmAssiImportReferenzDataBase
         txtArtengruppe.SelectOnFocus = True
         txtArtengruppe.Size = New Size(396, 21)
         txtArtengruppe.TabIndex = 1
-        txtArtengruppe.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Listensteuerelement
+        txtArtengruppe.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDownList
         ' 
         ' txtRoteListeStand
         ' 

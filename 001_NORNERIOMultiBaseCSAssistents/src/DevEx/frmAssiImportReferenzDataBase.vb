@@ -39,19 +39,19 @@ Public Class frmAssiImportReferenzDataBase
 
             ' The list is rebuilt only when missing or when the shared dataset changed since the
             ' stored Ticks. Otherwise only its values are cleared.
-            If txtArtengruppe.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.IsUpdated(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.ReferenzArtGruppe, txtArtengruppe.Ticks) Then
+            If txtArtengruppe.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.IsUpdated(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Artengruppe, txtArtengruppe.Ticks) Then
                 FieldNames.Clear()
-                FieldNames.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.ReferenzArtGruppe))
+                FieldNames.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Artengruppe))
                 With txtArtengruppe
-                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.Listensteuerelement
+                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.ReferenzArtGruppe, True, 0, BaseClasses.clsEnums.eAddInType.Application, "", "- keine Einschränkung -"),
-                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.ReferenzArtGruppe),
-                                  _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.ReferenzArtGruppe),
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Artengruppe, True, 0, BaseClasses.clsEnums.eAddInType.Unbekannt, "", "- keine Einschränkung -"),
+                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Artengruppe),
+                                  _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Artengruppe),
                                   FieldNames)
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtArtengruppe.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.ReferenzArtGruppe)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtArtengruppe.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Artengruppe)
             End If
 
             If txtArtengruppe.MustRefresh Then
@@ -61,7 +61,7 @@ Public Class frmAssiImportReferenzDataBase
             txtArtengruppe.Value = sValue
 
             ' Stores the current Ticks so a later call can detect changes.
-            txtArtengruppe.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.ReferenzArtGruppe)
+            txtArtengruppe.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Artengruppe)
 
         End If
 

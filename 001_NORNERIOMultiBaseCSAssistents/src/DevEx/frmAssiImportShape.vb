@@ -247,7 +247,7 @@ Public Class frmAssiImportShape
         _App = Application
 
         With Me.cboOrtstyp
-            .SetDataSource(_App.NetObjects.ComboBoxDatasets.StdDataTable(MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.PrimäreOrtstypen, True, 0, Nothing, "", ""), _App.NetObjects.ComboBoxDatasets.ValueMember(MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.PrimäreOrtstypen), _App.NetObjects.ComboBoxDatasets.DisplayMember(MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.PrimäreOrtstypen))
+            .SetDataSource(_App.NetObjects.ComboBoxDatasets.StdDataTable(MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Ortstypen, True, 0, Nothing, "", ""), _App.NetObjects.ComboBoxDatasets.ValueMember(MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Ortstypen), _App.NetObjects.ComboBoxDatasets.DisplayMember(MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Ortstypen))
         End With
 
         Me.txtShapeFile.Value = ""
@@ -527,7 +527,7 @@ Public Class frmAssiImportShape
             If tmpEPSG > 0 Then
                 Me.cboEPSG.EPSG = CType(tmpEPSG, clsCoordinateSystems.eKnownEPSGSystems)
             Else
-                Me.cboEPSG.EPSG = clsCoordinateSystems.eKnownEPSGSystems.WGS_1984
+                Me.cboEPSG.EPSG = clsCoordinateSystems.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84
             End If
 
             'OK

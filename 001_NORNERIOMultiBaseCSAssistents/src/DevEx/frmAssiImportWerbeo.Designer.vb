@@ -419,7 +419,7 @@ Partial Class frmAssiImportWerbeo
         Me.txtHerkunft.SelectOnFocus = True
         Me.txtHerkunft.Size = New System.Drawing.Size(396, 21)
         Me.txtHerkunft.TabIndex = 0
-        Me.txtHerkunft.Type = Standard.Controls.DevEx.FilterTextBox.eType.Standard
+        Me.txtHerkunft.Type = Standard.Controls.DevEx.FilterTextBox.eType.DropDownList
         '
         'chkChangedBeobachtungen
         '

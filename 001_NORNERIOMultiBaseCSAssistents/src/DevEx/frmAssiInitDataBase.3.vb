@@ -82,7 +82,7 @@ Partial Public Class frmAssiInitDataBase
 
         ' Suchen, ob lokaler Server Dienst installiert ist
         Dim sc() As ServiceController
-        sc = ServiceController.GetServices
+        Try : sc = ServiceController.GetServices : Catch ex As NotImplementedException : sc = {} : End Try ' Mono on Linux lists no Windows services.
 
         For Each scTemp As ServiceController In sc
             ' Matching is on the trimmed, upper-cased display name. The first match wins because

@@ -261,7 +261,7 @@ Partial Public Class frmAssiInitDataBase
 				For Each _tab As clsTables.eTables In _StammdatenTabellen
 					Tab = New clsTable(_tab)
 
-					dat = Database.GetDataTable(Tab.TableName)
+					dat = Database.GetDataTable(Tab.TableName, "")
 					If dat IsNot Nothing Then rc(_tab) = dat
 				Next
 

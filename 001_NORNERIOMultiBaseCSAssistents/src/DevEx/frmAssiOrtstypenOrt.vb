@@ -149,7 +149,7 @@ Namespace DevEx
             For Each iID_Ortstyp As Integer In _ID_Ortstypen
                 _Ort.Mapping_ID_Ortstyp_Add(iID_Ortstyp)
             Next
-            _Ort.Store(False)
+            _Ort.Store()
 
             Me.DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()

@@ -85,7 +85,7 @@ Public NotInheritable Class clsErscheinungsbild
     ''' <summary>
     ''' Index 0 ("Standard") has no case of its own and falls through to the Default palette.
     ''' </summary>
-    Private Shared Function Palette(ByVal Index As Integer) As SkinSvgPalette
+    Private Shared Function Palette(ByVal Index As Integer) As SvgPaletteStyle
         Select Case Index
             Case 1
                 Return SkinSvgPalette.WXICompact.Calmness

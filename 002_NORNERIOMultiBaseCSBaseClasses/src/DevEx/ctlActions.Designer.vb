@@ -189,7 +189,6 @@ Partial Class ctlActions
         cboDefaultBeobachter.BorderStyle = DevExpress.XtraEditors.Controls.BorderStyles.NoBorder
         cboDefaultBeobachter.ButtonToolTip = ""
         cboDefaultBeobachter.DataFilter = ""
-        cboDefaultBeobachter.DataSource = Nothing
         cboDefaultBeobachter.DataTable = Nothing
         cboDefaultBeobachter.DisplayMember = ""
         cboDefaultBeobachter.InfoText = ""
@@ -200,11 +199,9 @@ Partial Class ctlActions
         cboDefaultBeobachter.ListTimerInterval = 200
         cboDefaultBeobachter.Location = New Point(264, -139)
         cboDefaultBeobachter.Name = "cboDefaultBeobachter"
-        cboDefaultBeobachter.NullText = ""
         cboDefaultBeobachter.OwnerForm = Nothing
         cboDefaultBeobachter.SearchInText = True
         cboDefaultBeobachter.SearchInValueMember = True
-        cboDefaultBeobachter.SearchMode = DevExpress.XtraEditors.Controls.SearchMode.AutoSearch
         cboDefaultBeobachter.SearchOnlyDisplayMember = False
         cboDefaultBeobachter.SelectOnFocus = True
         cboDefaultBeobachter.Size = New Size(255, 20)
@@ -214,7 +211,7 @@ Partial Class ctlActions
         cboDefaultBeobachter.TagExt = Nothing
         cboDefaultBeobachter.TextBorderColor = Nothing
         cboDefaultBeobachter.Ticks = 0L
-        cboDefaultBeobachter.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.ComboBox
+        cboDefaultBeobachter.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         cboDefaultBeobachter.Value = ""
         cboDefaultBeobachter.ValueMember = ""
         ' 
@@ -237,7 +234,6 @@ Partial Class ctlActions
         cboDefaultBestimmer.BorderStyle = DevExpress.XtraEditors.Controls.BorderStyles.NoBorder
         cboDefaultBestimmer.ButtonToolTip = ""
         cboDefaultBestimmer.DataFilter = ""
-        cboDefaultBestimmer.DataSource = Nothing
         cboDefaultBestimmer.DataTable = Nothing
         cboDefaultBestimmer.DisplayMember = ""
         cboDefaultBestimmer.InfoText = ""
@@ -248,11 +244,9 @@ Partial Class ctlActions
         cboDefaultBestimmer.ListTimerInterval = 200
         cboDefaultBestimmer.Location = New Point(264, -115)
         cboDefaultBestimmer.Name = "cboDefaultBestimmer"
-        cboDefaultBestimmer.NullText = ""
         cboDefaultBestimmer.OwnerForm = Nothing
         cboDefaultBestimmer.SearchInText = True
         cboDefaultBestimmer.SearchInValueMember = True
-        cboDefaultBestimmer.SearchMode = DevExpress.XtraEditors.Controls.SearchMode.AutoSearch
         cboDefaultBestimmer.SearchOnlyDisplayMember = False
         cboDefaultBestimmer.SelectOnFocus = True
         cboDefaultBestimmer.Size = New Size(255, 20)
@@ -262,7 +256,7 @@ Partial Class ctlActions
         cboDefaultBestimmer.TagExt = Nothing
         cboDefaultBestimmer.TextBorderColor = Nothing
         cboDefaultBestimmer.Ticks = 0L
-        cboDefaultBestimmer.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.ComboBox
+        cboDefaultBestimmer.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         cboDefaultBestimmer.Value = ""
         cboDefaultBestimmer.ValueMember = ""
         ' 
@@ -285,7 +279,6 @@ Partial Class ctlActions
         cboDefaultHerkunft.BorderStyle = DevExpress.XtraEditors.Controls.BorderStyles.NoBorder
         cboDefaultHerkunft.ButtonToolTip = ""
         cboDefaultHerkunft.DataFilter = ""
-        cboDefaultHerkunft.DataSource = Nothing
         cboDefaultHerkunft.DataTable = Nothing
         cboDefaultHerkunft.DisplayMember = ""
         cboDefaultHerkunft.InfoText = ""
@@ -296,11 +289,9 @@ Partial Class ctlActions
         cboDefaultHerkunft.ListTimerInterval = 200
         cboDefaultHerkunft.Location = New Point(264, -91)
         cboDefaultHerkunft.Name = "cboDefaultHerkunft"
-        cboDefaultHerkunft.NullText = ""
         cboDefaultHerkunft.OwnerForm = Nothing
         cboDefaultHerkunft.SearchInText = True
         cboDefaultHerkunft.SearchInValueMember = True
-        cboDefaultHerkunft.SearchMode = DevExpress.XtraEditors.Controls.SearchMode.AutoSearch
         cboDefaultHerkunft.SearchOnlyDisplayMember = False
         cboDefaultHerkunft.SelectOnFocus = True
         cboDefaultHerkunft.Size = New Size(255, 20)
@@ -310,7 +301,7 @@ Partial Class ctlActions
         cboDefaultHerkunft.TagExt = Nothing
         cboDefaultHerkunft.TextBorderColor = Nothing
         cboDefaultHerkunft.Ticks = 0L
-        cboDefaultHerkunft.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.ComboBox
+        cboDefaultHerkunft.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         cboDefaultHerkunft.Value = ""
         cboDefaultHerkunft.ValueMember = ""
         ' 

@@ -133,7 +133,7 @@ Namespace DevEx
                 tWerte.Clear()
                 tWerte.Add(Me.App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter))
                 With cboDefaultBeobachter
-                    .Type = FilterTextBox.eType.ValueOnly
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Beobachter, True, 0, clsEnums.eAddInType.Unbekannt, "", ""),
                                   App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter),
@@ -154,7 +154,7 @@ Namespace DevEx
                 tWerte.Clear()
                 tWerte.Add(Me.App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter))
                 With cboDefaultBestimmer
-                    .Type = FilterTextBox.eType.ValueOnly
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Beobachter, True, 0, clsEnums.eAddInType.Unbekannt, "", ""),
                                   App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter),
@@ -174,7 +174,7 @@ Namespace DevEx
                 tWerte.Clear()
                 tWerte.Add(Me.App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Herkunft))
                 With cboDefaultHerkunft
-                    .Type = FilterTextBox.eType.ValueOnly
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Herkunft, True, 0, clsEnums.eAddInType.Unbekannt, "", ""), App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Herkunft), App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Herkunft), tWerte)
                 End With

@@ -84,7 +84,7 @@ Public Class ctlBarrierefreiheit
     ''' Zeigt an, ob Windows zurzeit eine Sprachausgabe führt.
     ''' </summary>
     Private Sub ZeigeSprachausgabestand()
-        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IstSprachausgabeAktiv() Then
+        If NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.IstSprachausgabeAktiv() Then
             lblSprachausgabe.Text = "Windows meldet zurzeit eine laufende Sprachausgabe."
         Else
             lblSprachausgabe.Text = "Windows meldet zurzeit keine laufende Sprachausgabe."

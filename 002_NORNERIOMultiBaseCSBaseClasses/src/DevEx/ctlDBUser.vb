@@ -156,7 +156,7 @@ Public Class ctlDBUser
         ' Account sessions read users from the account license. Every other mode reads them from
         ' the database license.
         Select Case App.System.SessionMode
-            Case eSessionMode.Account
+            Case clsApplication_System.eSessionMode.Account
                 dSet = App.License_Account.GetUserDataset(strErrMsg)
             Case Else
                 dSet = App.License_DataBase.GetUserDataset(strErrMsg)
@@ -205,7 +205,7 @@ Public Class ctlDBUser
         If App Is Nothing Then Exit Sub
         If App.Optionen Is Nothing Then Exit Sub
 
-        clsFunctions.SetGridViewFont(viewUsers, App.Optionen.ViewSettings.ListItemSize, App.Optionen.ViewSettings.ListItemFont)
+        NORNERIO.Standard.Controls.clsFunctions.SetGridViewFont(viewUsers, App.Optionen.ViewSettings.ListItemSize, App.Optionen.ViewSettings.ListItemFont)
     End Sub
 
     Private Sub ClearSelection()

@@ -49,8 +49,8 @@ Public Class ctlFundpunktverortung
         chkAutoHoehe.Checked = _Options.AutoHoehe
         chkAutoOrtsbezeichnung.Checked = _Options.AutoOrtsbezeichnung
         chkOpenMapAfterSetBasisort.Checked = _Options.IsOpenMapAfterSetBasisOrt
-        txtMaxKachelAge.Value = CStr(_Options.Map_MaxKachelAge)
-        txtMaxKachelCount.Value = CStr(_Options.Map_MaxKachelCount)
+        txtMaxKachelAge.Value = CStr(_Options.GMap_MaxKachelAge)
+        txtMaxKachelCount.Value = CStr(_Options.GMap_MaxKachelCount)
         Laedt = False
     End Sub
 
@@ -96,8 +96,8 @@ Public Class ctlFundpunktverortung
         If _Options Is Nothing Then Return
 
         MerkeAenderung()
-        _Options.Map_MaxKachelAge = Ganzzahl(txtMaxKachelAge.Value)
-        _Options.Map_MaxKachelCount = Ganzzahl(txtMaxKachelCount.Value)
+        _Options.GMap_MaxKachelAge = Ganzzahl(txtMaxKachelAge.Value)
+        _Options.GMap_MaxKachelCount = Ganzzahl(txtMaxKachelCount.Value)
     End Sub
 
     ''' <summary>

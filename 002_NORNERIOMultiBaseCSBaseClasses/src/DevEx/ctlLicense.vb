@@ -213,8 +213,8 @@ Public Class ctlLicense
             .AllowUserResizeRows = False
             .AllowUserResizeColumns = False
             .ShowRowHeaders = False 'Fußangabe nach Datenzeilen entfernen (unschön)
-            .BildlaufSenkrecht = eBildlauf.Anzeigen 'die Scrollleiste immer anzeigen, damit die Darstellung bei der ganzen Lizenzliste gleich aussieht.
-            .BildlaufWaagerecht = eBildlauf.Ausblenden
+            .BildlaufSenkrecht = eBildlauf.Immer 'die Scrollleiste immer anzeigen, damit die Darstellung bei der ganzen Lizenzliste gleich aussieht.
+            .BildlaufWaagerecht = eBildlauf.Aus
 
             .ListItemSize = App.Optionen.ViewSettings.ListItemSize
             .ListItemFont = App.Optionen.ViewSettings.ListItemFont

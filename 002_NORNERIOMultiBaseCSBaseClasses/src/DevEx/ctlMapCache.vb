@@ -166,7 +166,7 @@ Public Class ctlMapCache
                     .IsHeaderVisible = True
                     .Caption = "Zoomstufe"
                     .IsShowCaption = True
-                    .InputType = frmInput.eInputType.Integer
+                    .InputType = frmInput.eInputType.Textbox
                     ' Accepts a single zoom level such as "12" or a range such as "10-18". Five
                     ' characters are enough for two-digit bounds.
                     .AllowedChars = "0123456789-"
@@ -203,7 +203,7 @@ Public Class ctlMapCache
                     ' The zoom passed here is never negative, so the zoom filter is always added.
                     ' DeleteKacheln passes -1 to delete every zoom level.
                     strSQL = LoeschAnweisung(CInt(NZ(Row("Type"), 0)), i, False)
-                    If strSQL.Length > 0 Then App.NetObjects.Access.Execute(App.Map.Map_Cache_Connection, strSQL, 180, Nothing, False)
+                    If strSQL.Length > 0 Then App.NetObjects.Access.Execute(App.Map.GMap_Cache_Connection, strSQL, 180, Nothing, False)
                 Next
             Next
 
@@ -248,7 +248,7 @@ Public Class ctlMapCache
             'Selektierte Zeilen löschen
             For Each Row As DataRowView In Me.DataGridView.AusgewaehlteZeilen
                 strSQL = LoeschAnweisung(CInt(NZ(Row("Type"), 0)), -1, DeleteOnlyOldItems)
-                If strSQL.Length > 0 Then App.NetObjects.Access.Execute(App.Map.Map_Cache_Connection, strSQL, 180, Nothing, False)
+                If strSQL.Length > 0 Then App.NetObjects.Access.Execute(App.Map.GMap_Cache_Connection, strSQL, 180, Nothing, False)
             Next
 
             Me.UseWaitCursor = False
@@ -326,13 +326,13 @@ Public Class ctlMapCache
       Dim strName As String = ""
 
             If (App Is Nothing) Then Return False
-            App.Map.Map_Cache_Reset()
+            App.Map.GMap_Cache_Reset()
 
-            If (Not App.Map.Map_IsCacheUsed) Then Return False
+            If (Not App.Map.GMap_IsCacheUsed) Then Return False
 
             ' The query is chosen by the connection's eDBMS rather than by the storage dialect.
             ' Only PostgreSQL needs the quoted mixed-case names.
-            Dim strDBMS As eDBMS = App.NetObjects.Access.DBMS(App.Map.Map_Cache_Connection)
+            Dim strDBMS As eDBMS = App.NetObjects.Access.DBMS(App.Map.GMap_Cache_Connection)
             Select Case strDBMS
                 Case eDBMS.ePostGreSQL
                     ' Caption and MaxKachelalter are placeholder columns that the loop below fills
@@ -346,13 +346,13 @@ Public Class ctlMapCache
                 Root.Text = $"WebTileServer Kartencache ({strSpeicher.Dialekt.Name})"
             End If
 
-            objTable = App.NetObjects.Access.GetDataSet(App.Map.Map_Cache_Connection, strSQL, 180)
+            objTable = App.NetObjects.Access.GetDataSet(App.Map.GMap_Cache_Connection, strSQL, 180)
 
             If objTable Is Nothing Then
                 App.ShowMsgBox_Error("Kartencache konnte nicht gelesen werden", strMsg)
                 Return False
             Else
-                objWebTile = App.NetObjects.GetWMTSProvider
+                objWebTile = App.NetObjects.GetWebTileDienste
                 objTypes = objWebTile.DiensteSortiert()
             End If
 
@@ -385,7 +385,7 @@ Public Class ctlMapCache
 
             'Daten aufbereiten und anzeigen
             With Me.DataGridView
-                .BreiteAusfuellen = Standard.Controls.DevEx.GridEx.eBreiteAusfuellen.Spaltenbreite
+                .BreiteAusfuellen = Standard.Controls.DevEx.GridEx.eBreiteAusfuellen.Nie
                 .IsReadOnly = True
                 .IsCanEditCell = False
                 .AllowDrop = False
@@ -393,8 +393,8 @@ Public Class ctlMapCache
                 .AllowUserResizeColumns = True
                 .AllowUserEditColumnPositions = False
                 .ShowRowHeaders = False
-                .BildlaufSenkrecht = Standard.Controls.DevEx.GridEx.eBildlauf.Automatisch
-                .BildlaufWaagerecht = Standard.Controls.DevEx.GridEx.eBildlauf.Ausgeblendet
+                .BildlaufSenkrecht = Standard.Controls.DevEx.GridEx.eBildlauf.BeiBedarf
+                .BildlaufWaagerecht = Standard.Controls.DevEx.GridEx.eBildlauf.Aus
                 .ListItemSize = App.Optionen.ViewSettings.ListItemSize
                 .ListItemFont = App.Optionen.ViewSettings.ListItemFont
                 .SetDataSource(objTable.Tables(0), False)

@@ -59,7 +59,7 @@ Partial Class ctlProxy
         Me.ctlProxySetting.AppTitle = "Proxy-Einstellungen"
         Me.ctlProxySetting.Benutzer = ""
         Me.ctlProxySetting.Location = New System.Drawing.Point(12, 35)
-        Me.ctlProxySetting.Modus = NORNERIO.Standard.Components.clsEnums.eProxyModus.IESettings
+        Me.ctlProxySetting.Modus = NORNERIO.Standard.BaseClasses.Enums.eProxyType.eSystemProxy
         Me.ctlProxySetting.Name = "ctlProxySetting"
         Me.ctlProxySetting.Passwort = ""
         Me.ctlProxySetting.Port = 0

@@ -24,7 +24,7 @@ Public Class ctlProxy
         ' Wir setzen dem Steuerelement an dieser Stelle diese Eigenschaft,
         ' da das Layoutelement das Steuerelement bereits anheftet und somit der
         ' Designer die Eigenschaft nicht auszeichnen mag.
-        ctlProxySetting.OhneAussenrand = True
+        ctlProxySetting.BorderStyle = BorderStyle.None
 
         ' per Designer ging es nicht: Das Layout-Element braucht keinen Innenrand, und die Höhe
         ' muss fest eingestellt werden.
@@ -39,11 +39,11 @@ Public Class ctlProxy
         ' Damit Sich auch die Höhe des übergeordneten Layout-Elements automatisch anpaßt,
         ' wird ein Ereignishandler geschaffen, der sich um die Anpassung bemüht,
         ' wenn sich die Höhe des Steuerelements ändert.
-        AddHandler ctlProxySetting.BenoetigteHoeheGeaendert, New EventHandler(Sub(Sender As Object, e As EventArgs) HoeheAnpassen())
+        AddHandler ctlProxySetting.SizeChanged, New EventHandler(Sub(Sender As Object, e As EventArgs) HoeheAnpassen())
     End Sub
 
     Private Sub HoeheAnpassen()
-        Dim Neu = ctlProxySetting.BenoetigteHoehe
+        Dim Neu = ctlProxySetting.Height
         ' A height of zero or less is ignored, and an unchanged height skips resetting the
         ' constraints.
         If Neu <= 0 OrElse itemProxy.MaxSize.Height = Neu Then Return

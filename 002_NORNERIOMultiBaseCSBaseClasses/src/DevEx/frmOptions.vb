@@ -120,7 +120,7 @@ Public Partial Class frmOptions
 
             Case clsOptionen.eOptionSection.WebTileServerKartencache
                 ' The map cache page is offered only while the map uses a cache.
-                Return _App.Map.Map_IsCacheUsed
+                Return _App.Map.GMap_IsCacheUsed
 
             Case Else
                 Return True
@@ -575,7 +575,7 @@ Public Partial Class frmOptions
             If e.Node.Nodes.Count = 0 Then Return
 
             e.Node.Expanded = True
-            treeNavigation.FocusedNode = e.Node.Nodes(0)
+            treeNavigation.FocusedNode = CType(e.Node.Nodes(0), TreeListNode)
         Else
             ' Seitenknoten.
             Dim A = CType(e.Node.Tag, clsOptionen.eOptionSection)

@@ -377,6 +377,8 @@ Public Class frmConnection
         ' A trailing backslash is removed so that paths built below get exactly one separator. For
         ' example "C:\Daten\" becomes "C:\Daten" and then "C:\Daten\MultiBaseCS_Standard.mdf".
         If strAppPath.EndsWith("\") Then strAppPath = strAppPath.Substring(0, strAppPath.Length - 1)
+        ' Mono maps backslashes (MONO_IOMAP) in Directory.Exists but not in DirectoryInfo.GetFiles.
+        strAppPath = strAppPath.Replace("\"c, IO.Path.DirectorySeparatorChar)
 
         'LocalDB
         If IO.Directory.Exists(strAppPath) Then

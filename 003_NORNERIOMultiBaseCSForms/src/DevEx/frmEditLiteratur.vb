@@ -91,7 +91,7 @@ Public Class frmEditLiteratur
             DT.Rows.Add(Wert)
         Next
         With Auswahl
-            .Type = FilterTextBox.eType.Auswahlfeld
+            .Type = FilterTextBox.eType.DropDownList
             .OwnerForm = Me
             .AddDataTable(DT, "Wert", "Wert", New List(Of String) From {"Wert"})
             If .MustRefresh Then .Refresh()
@@ -206,7 +206,7 @@ Public Class frmEditLiteratur
     Private ReadOnly Property IstGast As Boolean
         Get
             Return Application IsNot Nothing AndAlso
-                   Application.User.UserGroup = clsEnums.eUserGroup.Gast
+                   Application.User.UserGroup = clsEnums.eUserGroup.Gast_1
         End Get
     End Property
 

@@ -207,7 +207,7 @@ Partial Class frmEditUser
         Me.txtUserName.MaxLength = 255
         Me.txtUserName.Size = New System.Drawing.Size(340, 21)
         Me.txtUserName.TabIndex = 0
-        Me.txtUserName.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+        Me.txtUserName.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'txtLogin
         '
@@ -218,7 +218,7 @@ Partial Class frmEditUser
         Me.txtLogin.MaxLength = 255
         Me.txtLogin.Size = New System.Drawing.Size(340, 21)
         Me.txtLogin.TabIndex = 1
-        Me.txtLogin.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+        Me.txtLogin.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'txtDomainUser
         '
@@ -228,7 +228,7 @@ Partial Class frmEditUser
         Me.txtDomainUser.Name = "txtDomainUser"
         Me.txtDomainUser.Size = New System.Drawing.Size(340, 21)
         Me.txtDomainUser.TabIndex = 2
-        Me.txtDomainUser.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+        Me.txtDomainUser.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'txtAbteilung
         '
@@ -239,7 +239,7 @@ Partial Class frmEditUser
         Me.txtAbteilung.MaxLength = 255
         Me.txtAbteilung.Size = New System.Drawing.Size(340, 21)
         Me.txtAbteilung.TabIndex = 3
-        Me.txtAbteilung.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+        Me.txtAbteilung.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'txteMail
         '
@@ -250,7 +250,7 @@ Partial Class frmEditUser
         Me.txteMail.MaxLength = 255
         Me.txteMail.Size = New System.Drawing.Size(340, 21)
         Me.txteMail.TabIndex = 4
-        Me.txteMail.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+        Me.txteMail.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'txtTelefon
         '
@@ -261,7 +261,7 @@ Partial Class frmEditUser
         Me.txtTelefon.MaxLength = 255
         Me.txtTelefon.Size = New System.Drawing.Size(340, 21)
         Me.txtTelefon.TabIndex = 5
-        Me.txtTelefon.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+        Me.txtTelefon.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'cboUserGroup
         '
@@ -271,7 +271,7 @@ Partial Class frmEditUser
         Me.cboUserGroup.Name = "cboUserGroup"
         Me.cboUserGroup.Size = New System.Drawing.Size(340, 21)
         Me.cboUserGroup.TabIndex = 6
-        Me.cboUserGroup.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Auswahl
+        Me.cboUserGroup.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
         '
         'txtKennwort1
         '
@@ -281,7 +281,7 @@ Partial Class frmEditUser
         Me.txtKennwort1.Name = "txtKennwort1"
         Me.txtKennwort1.Size = New System.Drawing.Size(340, 21)
         Me.txtKennwort1.TabIndex = 7
-        Me.txtKennwort1.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text_onlyFirstCharUpper
+        Me.txtKennwort1.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'txtKennwort2
         '
@@ -291,7 +291,7 @@ Partial Class frmEditUser
         Me.txtKennwort2.Name = "txtKennwort2"
         Me.txtKennwort2.Size = New System.Drawing.Size(340, 21)
         Me.txtKennwort2.TabIndex = 8
-        Me.txtKennwort2.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text_onlyFirstCharUpper
+        Me.txtKennwort2.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'chkChangePWD
         '
@@ -313,7 +313,7 @@ Partial Class frmEditUser
         Me.txtUserSQL.MaxLength = 4000
         Me.txtUserSQL.Size = New System.Drawing.Size(460, 100)
         Me.txtUserSQL.TabIndex = 10
-        Me.txtUserSQL.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Text
+        Me.txtUserSQL.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
         '
         'chkDisableUserSQL
         '
@@ -443,7 +443,7 @@ Partial Class frmEditUser
         Me.cboListCount.Name = "cboListCount"
         Me.cboListCount.Size = New System.Drawing.Size(340, 21)
         Me.cboListCount.TabIndex = 23
-        Me.cboListCount.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Auswahl
+        Me.cboListCount.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
         '
         'cboHerkunftModus
         '
@@ -453,7 +453,7 @@ Partial Class frmEditUser
         Me.cboHerkunftModus.Name = "cboHerkunftModus"
         Me.cboHerkunftModus.Size = New System.Drawing.Size(340, 21)
         Me.cboHerkunftModus.TabIndex = 24
-        Me.cboHerkunftModus.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Auswahl
+        Me.cboHerkunftModus.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
         '
         'lstHerkuenfte
         '

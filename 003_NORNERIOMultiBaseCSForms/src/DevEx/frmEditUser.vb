@@ -226,7 +226,7 @@ Public Class frmEditUser
     Private Property Modus() As eModus
         Get ' Nicht abrufen, wenn noch keine Instanz da ist.
             If _App Is Nothing = True Then Return eModus.UserRights
-            If _App.Version.AppType <> BaseClasses.clsEnums.eAppType.MultiBaseCS Then Return eModus.UserRights
+            If _App.Version.AppType <> BaseClasses.clsEnums.eAppType.Server Then Return eModus.UserRights
             If Application.Optionen.UserManagementSettings.UseLogin = False Then Return eModus.UserRights
             ' The default "1" is eModus.UserRights. A stored number outside 1 to 3 matches no case
             ' in RefreshDesign, so the groups and buttons are left unchanged.
@@ -264,11 +264,11 @@ Public Class frmEditUser
         With Me.cboUserGroup
             .Clear()
             .IsSorted = False 'Reihenfolge wie im Code
-            .AddItem(CInt(eUserGroup.Administrator_DB), "Datenbankadministrator", "", Nothing)
-            .AddItem(CInt(eUserGroup.Administrator), "Administrator", "", Nothing)
-            .AddItem(CInt(eUserGroup.Erfasser), "Erfasser", "", Nothing)
-            .AddItem(CInt(eUserGroup.Gast), "Gast", "", Nothing)
-            .AddItem(CInt(eUserGroup.Benutzerverwaltung), "Benutzerverwaltung", "", Nothing)
+            .AddItem(CInt(eUserGroup.DatenbankAdmin_4), "Datenbankadministrator", "", Nothing)
+            .AddItem(CInt(eUserGroup.Admin_3), "Administrator", "", Nothing)
+            .AddItem(CInt(eUserGroup.Erfasser_2), "Erfasser", "", Nothing)
+            .AddItem(CInt(eUserGroup.Gast_1), "Gast", "", Nothing)
+            .AddItem(CInt(eUserGroup.Benutzerverwaltung_0), "Benutzerverwaltung", "", Nothing)
         End With
 
         With Me.cboHerkunftModus
@@ -304,7 +304,7 @@ Public Class frmEditUser
         Me._cmdModeLoginLog.Visible = False
         Me._cmdModeEditLog.Visible = False
 
-        If _App.Version.AppType = BaseClasses.clsEnums.eAppType.MultiBaseCS Then
+        If _App.Version.AppType = BaseClasses.clsEnums.eAppType.Server Then
             If Me.Application.Optionen.UserManagementSettings.UseLogin = True Then
                 Me._cmdModeRights.Visible = True
                 Me._cmdModeLoginLog.Visible = True
@@ -370,7 +370,7 @@ Public Class frmEditUser
         Dim oDS As DataSet
 
         Select Case _App.Database.DBMS
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
                 ' Oracle applies ROWNUM before ORDER BY, so the limit is put on an ordered
                 ' subquery. This keeps the 10000 newest entries rather than 10000 arbitrary ones.
                 oStb.Append("SELECT * FROM " &
@@ -386,7 +386,7 @@ Public Class frmEditUser
                             " WHERE ROWNUM <= 10000")
 
             ' The same 10000 newest entries, limited with LIMIT; other DBMS use TOP.
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MySql, NORNERIO.Standard.BaseClasses.Enums.eDBMS.PostgreSQL
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eMySQL, NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                 oStb.Append("SELECT FieldName AS FieldName, ValueOld AS ValueOld, ValueNew AS ValueNew," &
                             " ChangeDate AS Datum," &
                             " tblUserLog.DomainUser AS DomainUser," &
@@ -446,7 +446,7 @@ Public Class frmEditUser
         Dim oDS As DataSet
 
         Select Case _App.Database.DBMS
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
                 ' The Aktion column is filled in code below. Oracle treats '' as NULL, so a typed
                 ' NULL column is selected instead of an empty string.
                 oStb.Append("SELECT * FROM " &
@@ -457,7 +457,7 @@ Public Class frmEditUser
                             " ORDER BY Date_Action DESC) A" &
                             " WHERE ROWNUM <= 10000")
 
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MySql, NORNERIO.Standard.BaseClasses.Enums.eDBMS.PostgreSQL
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eMySQL, NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                 oStb.Append("SELECT '' AS Aktion, ID_Action AS ID_Action," &
                             " Date_Action AS Datum, DomainUser AS DomainUser, MaschineName AS MaschineName" &
                             " FROM tblUserLogin" &
@@ -673,7 +673,7 @@ Public Class frmEditUser
         ' GetUserGroupDefaultRightsData returns -1 when the group leaves a right free; anything
         ' else is forced. Example: 1 checks the box and disables it, 0 clears and disables it, and
         ' -1 keeps the current value and leaves it editable.
-        iValue = _App.User.GetUserGroupDefaultRightsData(oGruppe, eUserGroupDefaultData.Herausgabe)
+        iValue = _App.User.GetUserGroupDefaultRightsData(oGruppe, eUserGroupDefaultData.DisableHerausgabe)
         If iValue > -1 Then
             Me.chkDisableHerausgabe.Checked = CBool(iValue)
             Me.chkDisableHerausgabe.Enabled = False
@@ -721,7 +721,7 @@ Public Class frmEditUser
             Me.chkFFHMonitoring.Enabled = True
         End If
 
-        iValue = _App.User.GetUserGroupDefaultRightsData(oGruppe, eUserGroupDefaultData.NurIntern)
+        iValue = _App.User.GetUserGroupDefaultRightsData(oGruppe, eUserGroupDefaultData.NoIntern)
         If iValue > -1 Then
             Me.chkNoIntern.Checked = CBool(iValue)
             Me.chkNoIntern.Enabled = False
@@ -729,7 +729,7 @@ Public Class frmEditUser
             Me.chkNoIntern.Enabled = True
         End If
 
-        iValue = _App.User.GetUserGroupDefaultRightsData(oGruppe, eUserGroupDefaultData.NichtFalsch)
+        iValue = _App.User.GetUserGroupDefaultRightsData(oGruppe, eUserGroupDefaultData.NoFalse)
         If iValue > -1 Then
             Me.chkNoFalse.Checked = CBool(iValue)
             Me.chkNoFalse.Enabled = False
@@ -761,7 +761,7 @@ Public Class frmEditUser
             Me.chkSQLSelect.Enabled = True
         End If
 
-        iValue = _App.User.GetUserGroupDefaultRightsData(oGruppe, eUserGroupDefaultData.UserHerkunftModus)
+        iValue = _App.User.GetUserGroupDefaultRightsData(oGruppe, eUserGroupDefaultData.UseHerkuenfte)
         If iValue > -1 Then
             Me.cboHerkunftModus.IsReadOnly = True
             Me.cboHerkunftModus.Enabled = False
@@ -771,7 +771,7 @@ Public Class frmEditUser
             Me.cboHerkunftModus.Enabled = True
         End If
 
-        iValue = _App.User.GetUserGroupDefaultRightsData(oGruppe, eUserGroupDefaultData.UserPwdChange)
+        iValue = _App.User.GetUserGroupDefaultRightsData(oGruppe, eUserGroupDefaultData.ChangePWD)
         If iValue > -1 Then
             Me.chkChangePWD.Checked = CBool(iValue)
             Me.chkChangePWD.Enabled = False
@@ -783,7 +783,7 @@ Public Class frmEditUser
         ' switched off. It also blocks adding or removing Herkünfte. Any other group re-enables
         ' these, undoing an earlier switch to Benutzerverwaltung.
         Select Case oGruppe
-            Case eUserGroup.Benutzerverwaltung
+            Case eUserGroup.Benutzerverwaltung_0
                 Me.cboListCount.Value = CStr(100)
                 Me.cboListCount.Enabled = False
                 Me._cmdHerkunftAdd.Enabled = False
@@ -846,19 +846,19 @@ Public Class frmEditUser
 
         ' Set as soon as the group forces any single right. It only decides which hint is shown.
         Dim bKeineRechte As Boolean = False
-        For Each iRecht As eUserGroupDefaultData In {eUserGroupDefaultData.Herausgabe,
+        For Each iRecht As eUserGroupDefaultData In {eUserGroupDefaultData.DisableHerausgabe,
                                                      eUserGroupDefaultData.EditKorrekturItems,
                                                      eUserGroupDefaultData.Export,
                                                      eUserGroupDefaultData.ExportMBCS,
                                                      eUserGroupDefaultData.Import,
                                                      eUserGroupDefaultData.FFHMonitoring,
-                                                     eUserGroupDefaultData.NurIntern,
-                                                     eUserGroupDefaultData.NichtFalsch,
+                                                     eUserGroupDefaultData.NoIntern,
+                                                     eUserGroupDefaultData.NoFalse,
                                                      eUserGroupDefaultData.OnlyProtected,
                                                      eUserGroupDefaultData.SQLUpdate,
                                                      eUserGroupDefaultData.SQLSelect,
-                                                     eUserGroupDefaultData.UserHerkunftModus,
-                                                     eUserGroupDefaultData.UserPwdChange}
+                                                     eUserGroupDefaultData.UseHerkuenfte,
+                                                     eUserGroupDefaultData.ChangePWD}
             If _App.User.GetUserGroupDefaultRightsData(oGruppe, iRecht) > -1 Then
                 bKeineRechte = True
                 Exit For
@@ -1002,9 +1002,9 @@ Public Class frmEditUser
         Me.chkSQLUpdate.Checked = False
         Me.chkEditKorrekturItems.Checked = True
 
-        Me.cboHerkunftModus.Value = CStr(CInt(BaseClasses.clsEnums.eModeHerkunft.NurEigene))
+        Me.cboHerkunftModus.Value = CStr(CInt(BaseClasses.clsEnums.eModeHerkunft.ReduceRights))
         Me.cboListCount.Value = CStr(10000)
-        Me.cboUserGroup.Value = CStr(CInt(eUserGroup.Erfasser))
+        Me.cboUserGroup.Value = CStr(CInt(eUserGroup.Erfasser_2))
 
         Me.lstHerkuenfte.Items.Clear()
         Me.GridGroupingControlEditLogs.DataSource = Nothing
@@ -1148,11 +1148,11 @@ Public Class frmEditUser
     End Sub
 
     Private Sub FormFooter_HelpButtonClick() Handles FormFooter.HelpButtonClick
-        Call _App.System.ShowHelp(eHelpContext.BenutzerBearbeiten, "")
+        Call _App.System.ShowHelp(eHelpContext.Benutzerverwaltung, "")
     End Sub
 
     Private Sub frmEditUser_HelpButtonClicked(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles Me.HelpButtonClicked
-        Call _App.System.ShowHelp(eHelpContext.BenutzerBearbeiten, "")
+        Call _App.System.ShowHelp(eHelpContext.Benutzerverwaltung, "")
     End Sub
 
     Private Sub HerkunftHinzufuegen()
@@ -1175,12 +1175,12 @@ Public Class frmEditUser
         _App.NetObjects.Functions.SetStyle_ListSearch(oListSearch, _App)
         With oListSearch
             If Me.User.Herkunft_Contains_Empty = True Then
-                .Datatable = _App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Herkunft, False, 0, eAddInType.Std, "", "")
+                .Datatable = _App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Herkunft, False, 0, eAddInType.Unbekannt, "", "")
             Else
                 Dim strOrg As String = _App.NetObjects.ComboBoxDatasets.EmptyItemText
 
                 _App.NetObjects.ComboBoxDatasets.EmptyItemText = "- ohne Herkunftsangabe -"
-                .Datatable = _App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Herkunft, True, 0, eAddInType.Std, "", "")
+                .Datatable = _App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Herkunft, True, 0, eAddInType.Unbekannt, "", "")
                 _App.NetObjects.ComboBoxDatasets.EmptyItemText = strOrg
             End If
 
@@ -1191,7 +1191,7 @@ Public Class frmEditUser
             Select Case Application.Database.DBMS
                 ' For Access and SQL Server the braces are stripped from the exclusion list; other
                 ' DBMS get it unchanged. Origins already assigned are hidden from the search.
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSAccess, NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLserver
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                     .Exclude = Me.User.Herkunft_GUID_Herkunft_IN_SQL.Replace("{", "").Replace("}", "").Trim
                 Case Else
                     .Exclude = Me.User.Herkunft_GUID_Herkunft_IN_SQL
@@ -1268,7 +1268,7 @@ Public Class frmEditUser
             .Login = oBenutzerdaten.Value.Nachname
             .EMail = oBenutzerdaten.Value.EMail
             .ID_Owner = 1511
-            .Flag_Deleted = False
+            '.Flag_Deleted = False ' clsUser (002) has no Flag_Deleted yet; a new user is not deleted anyway.
         End With
 
         Call Me.BearbeitungTitelSetzen(Me.Root, "Benutzer",

@@ -16,10 +16,10 @@ Namespace DevEx
 
         Private Sub FillCombos()
             cboTableType.Clear()
-            cboTableType.AddItem(clsEnums.eUserSQLTableType.Observations, "Beobachtungsdaten")
-            cboTableType.AddItem(clsEnums.eUserSQLTableType.Species, "Stammdaten (Arten)")
-            cboTableType.AddItem(clsEnums.eUserSQLTableType.Observers, "Stammdaten (Beobachter)")
-            cboTableType.AddItem(clsEnums.eUserSQLTableType.Locations, "Orte und Gebiete")
+            cboTableType.AddItem(clsEnums.eUserSQLTableType.tblDaten, "Beobachtungsdaten")
+            cboTableType.AddItem(clsEnums.eUserSQLTableType.tblMasterData_Arten, "Stammdaten (Arten)")
+            cboTableType.AddItem(clsEnums.eUserSQLTableType.tblMasterData_Beobachter, "Stammdaten (Beobachter)")
+            cboTableType.AddItem(clsEnums.eUserSQLTableType.tblOrte, "Orte und Gebiete")
         End Sub
 
         Private Sub ClearData()
@@ -27,7 +27,7 @@ Namespace DevEx
             txtBeschreibung.Value = ""
             txtIDSQL.Value = ""
             txtBezeichnung.Value = ""
-            cboTableType.Value = CStr(clsEnums.eUserSQLTableType.Observations)
+            cboTableType.Value = CStr(clsEnums.eUserSQLTableType.tblDaten)
         End Sub
 
         Private Sub frmEditUserSQL_Shown(sender As Object, e As EventArgs) Handles Me.Shown
@@ -39,7 +39,7 @@ Namespace DevEx
                 FillCombos()
                 ' Set again after FillCombos because the value from ClearData was assigned while
                 ' the combo was still empty.
-                cboTableType.Value = CStr(clsEnums.eUserSQLTableType.Observations)
+                cboTableType.Value = CStr(clsEnums.eUserSQLTableType.tblDaten)
             Else
                 _UserSQL = New clsUserSQL(Application, ID_SQL)
                 ClearData()
@@ -68,7 +68,7 @@ Namespace DevEx
                 ' Editing is allowed for the owner, an Administrator or a SystemAdministrator.
                 ' SystemAdministrator needs its own test because the Administrator comparison
                 ' alone would treat it as a foreign user.
-                If Not (_UserSQL.ID_User <> Application.User.ID_User AndAlso Application.User.UserGroup <> clsEnums.eUserGroup.Administrator) OrElse Application.User.UserGroup = clsEnums.eUserGroup.SystemAdministrator Then
+                If Not (_UserSQL.ID_User <> Application.User.ID_User AndAlso Application.User.UserGroup <> clsEnums.eUserGroup.Admin_3) OrElse Application.User.UserGroup = clsEnums.eUserGroup.DatenbankAdmin_4 Then
                     BearbeitungTitelSetzen(Root, "SQL-Statement", "Neues SQL-Statement", False, _UserSQL.SQLName)
                     cboTableType.FocusEditor()
                 Else

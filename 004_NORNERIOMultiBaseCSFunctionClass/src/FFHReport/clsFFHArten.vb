@@ -140,7 +140,7 @@ Class clsFFHArten
     ''' <summary>
     ''' Zero-based index over the one-based Collection; Index &gt;= Count gives Nothing.
     ''' </summary>
-    Public ReadOnly Property Item(ByVal Index As Integer) As clsFFHArt
+    Default Public ReadOnly Property Item(ByVal Index As Integer) As clsFFHArt
         Get
             If Index < _Arten.Count Then
                 Index += 1

@@ -282,6 +282,12 @@ Partial Friend Class clsFFHBegehung
         _Beobachter = Beobachter
     End Sub
 
+    Public Sub New(ByVal Monat As Integer, ByVal Jahr As Integer, ByVal Beobachter As String)
+        _Monat = Monat
+        _Jahr = Jahr
+        _Beobachter = Beobachter
+    End Sub
+
     Public Property Datum() As Date
         Get
             Return _Datum

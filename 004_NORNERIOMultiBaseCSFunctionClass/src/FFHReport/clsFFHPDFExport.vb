@@ -499,7 +499,7 @@ Public Class clsFFHPDFExport
 
         Try
             Headline = _Headline
-            If Headline <> "" Then NORNERIO.Standard.PDF.Functions.AddPDFText(_Doc, Headline, HorizontalAlignment.Center, 20, "Helvetica", 14, 0, eFontStyle.FontStyleBold)
+            If Headline <> "" Then NORNERIO.Standard.PDF.Functions.AddPDFText(_Doc, Headline, HorizontalAlignment.Center, 20, "Helvetica", 14, 0, NORNERIO.Standard.PDF.Enums.FontStyle.BOLD)
 
             AddPDF_Title = True
         Catch ex As Exception
@@ -525,7 +525,7 @@ Public Class clsFFHPDFExport
             TableColumnWidths.SetValue(25, 1)
             TableColumnWidths.SetValue(25, 2)
             TableColumnWidths.SetValue(25, 3)
-            oTable = NORNERIO.Standard.PDF.Functions.AddPDFPTable(4, 100, TableColumnWidths, 1, HorizontalAlignment.Left, VerticalAlignment.Top, 0, 0, True, True)
+            oTable = NORNERIO.Standard.PDF.Functions.CreatePDFPTable(4, 100, TableColumnWidths, 1, HorizontalAlignment.Left, VerticalAlignment.Top, 0, 0, True, True)
             oTable.KeepTogether = True
 
             AddPDFPTableCellText(oTable, "Gebietsname", FontFactory.GetFont("Helvetica", 11, iTextSharp.text.Font.BOLD), Color, HorizontalAlignment.Center, VerticalAlignment.Center, TableBorderWidth + 5, 0, -1, 1.1, 1, 1)
@@ -575,7 +575,7 @@ Public Class clsFFHPDFExport
             AddPDFPTableCellText(oTable, _FFHOrtsdaten.Biotop, FontFactory.GetFont("Helvetica", FontSize, iTextSharp.text.Font.NORMAL), Color, HorizontalAlignment.Left, VerticalAlignment.Top, TableBorderWidth, 0, -1, 1.1, 1, 1)
 
             _Doc.Add(oTable)
-            NORNERIO.Standard.PDF.Functions.AddPDFText(_Doc, " ", HorizontalAlignment.Center, 0, "Helvetica", 8, 0, eFontStyle.FontStyleRegular)
+            NORNERIO.Standard.PDF.Functions.AddPDFText(_Doc, " ", HorizontalAlignment.Center, 0, "Helvetica", 8, 0, NORNERIO.Standard.PDF.Enums.FontStyle.NORMAL)
 
             AddPDF_OrtsHeader = True
         Catch ex As Exception
@@ -599,7 +599,7 @@ Public Class clsFFHPDFExport
             End If
 
             o = New clsImageProps(FileName)
-            Bemerkung = o.IPTCTags.Comment
+            Bemerkung = o.GetProperty_IPTC(clsImageProps.eIPTC.TagCaption)
             bRet = DrawImage(_Doc, _Writer, FileName, Headline, HeadlineTextSize, HeadlineBackgroundColor, Bemerkung, 8, MaxPageHeightPercent)
 
             AddPDF_Image = bRet
@@ -615,7 +615,7 @@ Public Class clsFFHPDFExport
     ''' </summary>
     Private Function AddPDF_OrtsDetails() As Boolean
         Dim oTable As iTextSharp.text.pdf.PdfPTable
-        Dim oCol As Collection
+        Dim oCol As Microsoft.VisualBasic.Collection
         Dim sSubject As String
         Dim TableColumnWidths As Single()
         Dim FontSize As Integer = 7
@@ -627,7 +627,7 @@ Public Class clsFFHPDFExport
             ReDim TableColumnWidths(1)
             TableColumnWidths.SetValue(30, 0)
             TableColumnWidths.SetValue(70, 1)
-            oTable = NORNERIO.Standard.PDF.Functions.AddPDFPTable(2, 100, TableColumnWidths, 1, HorizontalAlignment.Left, VerticalAlignment.Top, 0, 0, True, True)
+            oTable = NORNERIO.Standard.PDF.Functions.CreatePDFPTable(2, 100, TableColumnWidths, 1, HorizontalAlignment.Left, VerticalAlignment.Top, 0, 0, True, True)
             AddPDFPTableCellText(oTable, "Weitere Ortsdetails", FontFactory.GetFont("Helvetica", FontSize, iTextSharp.text.Font.BOLD), Color, HorizontalAlignment.Center, VerticalAlignment.Top, TableBorderWidth, 0, 0, 1.1, 2, 1)
             AddPDFPTableCellText(oTable, " ", FontFactory.GetFont("Helvetica", FontSize, iTextSharp.text.Font.NORMAL), Color, HorizontalAlignment.Left, VerticalAlignment.Top, TableBorderWidth, 0, 0, 1.1, 2, 1)
 
@@ -663,7 +663,7 @@ Public Class clsFFHPDFExport
             Next sSubject
             If DrawIT = True Then
                 _Doc.Add(oTable)
-                NORNERIO.Standard.PDF.Functions.AddPDFText(_Doc, " ", HorizontalAlignment.Center, 0, "Helvetica", 8, 0, eFontStyle.FontStyleRegular)
+                NORNERIO.Standard.PDF.Functions.AddPDFText(_Doc, " ", HorizontalAlignment.Center, 0, "Helvetica", 8, 0, NORNERIO.Standard.PDF.Enums.FontStyle.NORMAL)
             End If
             AddPDF_OrtsDetails = True
         Catch ex As Exception
@@ -699,7 +699,7 @@ Public Class clsFFHPDFExport
                 i = _Jahr
             End If
 
-            oTable = NORNERIO.Standard.PDF.Functions.AddPDFPTable(1, 100, TableColumnWidths, 0, HorizontalAlignment.Center, VerticalAlignment.Top, 0, 0, True, True)
+            oTable = NORNERIO.Standard.PDF.Functions.CreatePDFPTable(1, 100, TableColumnWidths, 0, HorizontalAlignment.Center, VerticalAlignment.Top, 0, 0, True, True)
             oTable.KeepTogether = True
 
 
@@ -720,22 +720,22 @@ Public Class clsFFHPDFExport
             End If
             _Doc.Add(oTable)
             ' Blank paragraphs give vertical space before the site summary.
-            NORNERIO.Standard.PDF.Functions.AddPDFText(_Doc, " ", HorizontalAlignment.Center, 0, "Helvetica", 8, 0, eFontStyle.FontStyleRegular)
-            NORNERIO.Standard.PDF.Functions.AddPDFText(_Doc, " ", HorizontalAlignment.Center, 0, "Helvetica", 8, 0, eFontStyle.FontStyleRegular)
-            NORNERIO.Standard.PDF.Functions.AddPDFText(_Doc, " ", HorizontalAlignment.Center, 0, "Helvetica", 8, 0, eFontStyle.FontStyleRegular)
-            NORNERIO.Standard.PDF.Functions.AddPDFText(_Doc, " ", HorizontalAlignment.Center, 0, "Helvetica", 8, 0, eFontStyle.FontStyleRegular)
-            NORNERIO.Standard.PDF.Functions.AddPDFText(_Doc, " ", HorizontalAlignment.Center, 0, "Helvetica", 8, 0, eFontStyle.FontStyleRegular)
-            NORNERIO.Standard.PDF.Functions.AddPDFText(_Doc, " ", HorizontalAlignment.Center, 0, "Helvetica", 8, 0, eFontStyle.FontStyleRegular)
-            NORNERIO.Standard.PDF.Functions.AddPDFText(_Doc, " ", HorizontalAlignment.Center, 0, "Helvetica", 8, 0, eFontStyle.FontStyleRegular)
-            NORNERIO.Standard.PDF.Functions.AddPDFText(_Doc, " ", HorizontalAlignment.Center, 0, "Helvetica", 8, 0, eFontStyle.FontStyleRegular)
-            NORNERIO.Standard.PDF.Functions.AddPDFText(_Doc, " ", HorizontalAlignment.Center, 0, "Helvetica", 8, 0, eFontStyle.FontStyleRegular)
-            NORNERIO.Standard.PDF.Functions.AddPDFText(_Doc, " ", HorizontalAlignment.Center, 0, "Helvetica", 8, 0, eFontStyle.FontStyleRegular)
+            NORNERIO.Standard.PDF.Functions.AddPDFText(_Doc, " ", HorizontalAlignment.Center, 0, "Helvetica", 8, 0, NORNERIO.Standard.PDF.Enums.FontStyle.NORMAL)
+            NORNERIO.Standard.PDF.Functions.AddPDFText(_Doc, " ", HorizontalAlignment.Center, 0, "Helvetica", 8, 0, NORNERIO.Standard.PDF.Enums.FontStyle.NORMAL)
+            NORNERIO.Standard.PDF.Functions.AddPDFText(_Doc, " ", HorizontalAlignment.Center, 0, "Helvetica", 8, 0, NORNERIO.Standard.PDF.Enums.FontStyle.NORMAL)
+            NORNERIO.Standard.PDF.Functions.AddPDFText(_Doc, " ", HorizontalAlignment.Center, 0, "Helvetica", 8, 0, NORNERIO.Standard.PDF.Enums.FontStyle.NORMAL)
+            NORNERIO.Standard.PDF.Functions.AddPDFText(_Doc, " ", HorizontalAlignment.Center, 0, "Helvetica", 8, 0, NORNERIO.Standard.PDF.Enums.FontStyle.NORMAL)
+            NORNERIO.Standard.PDF.Functions.AddPDFText(_Doc, " ", HorizontalAlignment.Center, 0, "Helvetica", 8, 0, NORNERIO.Standard.PDF.Enums.FontStyle.NORMAL)
+            NORNERIO.Standard.PDF.Functions.AddPDFText(_Doc, " ", HorizontalAlignment.Center, 0, "Helvetica", 8, 0, NORNERIO.Standard.PDF.Enums.FontStyle.NORMAL)
+            NORNERIO.Standard.PDF.Functions.AddPDFText(_Doc, " ", HorizontalAlignment.Center, 0, "Helvetica", 8, 0, NORNERIO.Standard.PDF.Enums.FontStyle.NORMAL)
+            NORNERIO.Standard.PDF.Functions.AddPDFText(_Doc, " ", HorizontalAlignment.Center, 0, "Helvetica", 8, 0, NORNERIO.Standard.PDF.Enums.FontStyle.NORMAL)
+            NORNERIO.Standard.PDF.Functions.AddPDFText(_Doc, " ", HorizontalAlignment.Center, 0, "Helvetica", 8, 0, NORNERIO.Standard.PDF.Enums.FontStyle.NORMAL)
 
 
             ReDim TableColumnWidths(1)
             TableColumnWidths.SetValue(20, 0)
             TableColumnWidths.SetValue(80, 1)
-            oTable = NORNERIO.Standard.PDF.Functions.AddPDFPTable(2, 100, TableColumnWidths, 1, HorizontalAlignment.Left, VerticalAlignment.Top, 0, 0, True, True)
+            oTable = NORNERIO.Standard.PDF.Functions.CreatePDFPTable(2, 100, TableColumnWidths, 1, HorizontalAlignment.Left, VerticalAlignment.Top, 0, 0, True, True)
             oTable.KeepTogether = True
 
             FontSize = 10
@@ -761,14 +761,14 @@ Public Class clsFFHPDFExport
             AddPDFPTableCellText(oTable, _FFHOrtsdaten.Rechtswert & "; " & _FFHOrtsdaten.Hochwert & vbNewLine & _FFHOrtsdaten.EPSGName, FontFactory.GetFont("Helvetica", FontSize, iTextSharp.text.Font.NORMAL), Color, HorizontalAlignment.Left, VerticalAlignment.Top, TableBorderWidth, 0, -1, 1.1, 1, 1)
 
             _Doc.Add(oTable)
-            NORNERIO.Standard.PDF.Functions.AddPDFText(_Doc, " ", HorizontalAlignment.Center, 0, "Helvetica", 8, 0, eFontStyle.FontStyleRegular)
-            NORNERIO.Standard.PDF.Functions.AddPDFText(_Doc, " ", HorizontalAlignment.Center, 0, "Helvetica", 8, 0, eFontStyle.FontStyleRegular)
+            NORNERIO.Standard.PDF.Functions.AddPDFText(_Doc, " ", HorizontalAlignment.Center, 0, "Helvetica", 8, 0, NORNERIO.Standard.PDF.Enums.FontStyle.NORMAL)
+            NORNERIO.Standard.PDF.Functions.AddPDFText(_Doc, " ", HorizontalAlignment.Center, 0, "Helvetica", 8, 0, NORNERIO.Standard.PDF.Enums.FontStyle.NORMAL)
 
             'Wenn im Gebiet keine Arten gefunden werden, einen Hinweis schreiben
             If FFHOrtsdaten.Arten.Count = 0 Then
                 ReDim TableColumnWidths(0)
                 TableColumnWidths.SetValue(100, 0)
-                oTable = NORNERIO.Standard.PDF.Functions.AddPDFPTable(1, 100, TableColumnWidths, 0, HorizontalAlignment.Center, VerticalAlignment.Top, 0, 0, True, True)
+                oTable = NORNERIO.Standard.PDF.Functions.CreatePDFPTable(1, 100, TableColumnWidths, 0, HorizontalAlignment.Center, VerticalAlignment.Top, 0, 0, True, True)
                 oTable.KeepTogether = True
 
                 FontSize = 10
@@ -815,7 +815,7 @@ Public Class clsFFHPDFExport
                 x = _Jahr
                 i = _Jahr
             End If
-            oTable = NORNERIO.Standard.PDF.Functions.AddPDFPTable(2, 100, TableColumnWidths, 1, HorizontalAlignment.Left, VerticalAlignment.Top, 0, 0, True, True)
+            oTable = NORNERIO.Standard.PDF.Functions.CreatePDFPTable(2, 100, TableColumnWidths, 1, HorizontalAlignment.Left, VerticalAlignment.Top, 0, 0, True, True)
             oTable.KeepTogether = True
 
             AddPDFPTableCellText(oTable, "Datum", FontFactory.GetFont("Helvetica", FontSize, iTextSharp.text.Font.BOLD), Color, HorizontalAlignment.Center, VerticalAlignment.Top, TableBorderWidth, 0, -1, 1.1, 1, 2)
@@ -850,7 +850,7 @@ Public Class clsFFHPDFExport
 
             If PrintIt Then
                 _Doc.Add(oTable)
-                NORNERIO.Standard.PDF.Functions.AddPDFText(_Doc, " ", HorizontalAlignment.Center, 0, "Helvetica", 8, 0, eFontStyle.FontStyleRegular)
+                NORNERIO.Standard.PDF.Functions.AddPDFText(_Doc, " ", HorizontalAlignment.Center, 0, "Helvetica", 8, 0, NORNERIO.Standard.PDF.Enums.FontStyle.NORMAL)
             End If
 
             AddPDF_Begehungen = True
@@ -871,7 +871,7 @@ Public Class clsFFHPDFExport
         Try
             ReDim TableColumnWidths(0)
             TableColumnWidths.SetValue(100, 0)
-            oTable = NORNERIO.Standard.PDF.Functions.AddPDFPTable(1, 100, TableColumnWidths, 1, HorizontalAlignment.Left, VerticalAlignment.Top, 0, 0, True, True)
+            oTable = NORNERIO.Standard.PDF.Functions.CreatePDFPTable(1, 100, TableColumnWidths, 1, HorizontalAlignment.Left, VerticalAlignment.Top, 0, 0, True, True)
             If IsLightGray Then
                 AddPDFPTableCellText(oTable, sText, FontFactory.GetFont("Helvetica", 11, iTextSharp.text.Font.BOLD), System.Drawing.Color.LightGray, HorizontalAlignment.Center, VerticalAlignment.Center, TableCellPadding + 5, 0, 1, 1.1, 3, 1)
             Else
@@ -960,7 +960,7 @@ Public Class clsFFHPDFExport
                             AddPDF_Headline(_Doc, sHeadline, False)
 
 
-                            oTable = NORNERIO.Standard.PDF.Functions.AddPDFPTable(8, 100, TableColumnWidths, 1, HorizontalAlignment.Left, VerticalAlignment.Top, 0, 0, True, True)
+                            oTable = NORNERIO.Standard.PDF.Functions.CreatePDFPTable(8, 100, TableColumnWidths, 1, HorizontalAlignment.Left, VerticalAlignment.Top, 0, 0, True, True)
                             AddPDFPTableCellText(oTable, "Datum", FontFactory.GetFont("Helvetica", FontSize, iTextSharp.text.Font.BOLD), Color, HorizontalAlignment.Center, VerticalAlignment.Center, TableBorderWidth, 0, -1, 1.1, 1, 1)
                             AddPDFPTableCellText(oTable, "Nachweistyp", FontFactory.GetFont("Helvetica", FontSize, iTextSharp.text.Font.BOLD), Color, HorizontalAlignment.Center, VerticalAlignment.Center, TableBorderWidth, 0, -1, 1.1, 1, 1)
                             AddPDFPTableCellText(oTable, "Reproduktion", FontFactory.GetFont("Helvetica", FontSize, iTextSharp.text.Font.BOLD), Color, HorizontalAlignment.Center, VerticalAlignment.Center, TableBorderWidth, 0, -1, 1.1, 1, 1)
@@ -979,7 +979,7 @@ Public Class clsFFHPDFExport
                                     AddPDFPTableCellText(oTable, NZ(oArt.Beobachtung(p).Datum, ""), FontFactory.GetFont("Helvetica", FontSize, iTextSharp.text.Font.NORMAL), Color, HorizontalAlignment.Left, VerticalAlignment.Top, TableBorderWidth, 0, -1, 1.1, 1, 1)
                                     AddPDFPTableCellText(oTable, oArt.Beobachtung(p).Nachweistyp, FontFactory.GetFont("Helvetica", FontSize, iTextSharp.text.Font.NORMAL), Color, HorizontalAlignment.Left, VerticalAlignment.Top, TableBorderWidth, 0, -1, 1.1, 1, 1)
                                     AddPDFPTableCellText(oTable, oArt.Beobachtung(p).Reproduktion, FontFactory.GetFont("Helvetica", FontSize, iTextSharp.text.Font.NORMAL), Color, HorizontalAlignment.Left, VerticalAlignment.Top, TableBorderWidth, 0, -1, 1.1, 1, 1)
-                                    AddPDFPTableCellText(oTable, NZ(oArt.Beobachtung(p).Anzahl, ""), FontFactory.GetFont("Helvetica", FontSize, iTextSharp.text.Font.NORMAL), Color, HorizontalAlignment.Center, VerticalAlignment.Top, TableBorderWidth, 0, -1, 1.1, 1, 1)
+                                    AddPDFPTableCellText(oTable, NZ(oArt.Beobachtung(p).AnzahlDisplayText, ""), FontFactory.GetFont("Helvetica", FontSize, iTextSharp.text.Font.NORMAL), Color, HorizontalAlignment.Center, VerticalAlignment.Top, TableBorderWidth, 0, -1, 1.1, 1, 1)
                                     AddPDFPTableCellText(oTable, oArt.Beobachtung(p).Einheit, FontFactory.GetFont("Helvetica", FontSize, iTextSharp.text.Font.NORMAL), Color, HorizontalAlignment.Left, VerticalAlignment.Top, TableBorderWidth, 0, -1, 1.1, 1, 1)
                                     AddPDFPTableCellText(oTable, NZ(oArt.Beobachtung(p).AnzahlDetails, ""), FontFactory.GetFont("Helvetica", FontSize, iTextSharp.text.Font.NORMAL), Color, HorizontalAlignment.Left, VerticalAlignment.Top, TableBorderWidth, 0, -1, 1.1, 1, 1)
                                     AddPDFPTableCellText(oTable, NZ(oArt.Beobachtung(p).AnzahlMaennlich, ""), FontFactory.GetFont("Helvetica", FontSize, iTextSharp.text.Font.NORMAL), Color, HorizontalAlignment.Center, VerticalAlignment.Top, TableBorderWidth, 0, -1, 1.1, 1, 1)
@@ -987,7 +987,7 @@ Public Class clsFFHPDFExport
                                 End If
                             Next p
                             _Doc.Add(oTable)
-                            NORNERIO.Standard.PDF.Functions.AddPDFText(_Doc, " ", HorizontalAlignment.Center, 0, "Helvetica", 8, 0, eFontStyle.FontStyleRegular)
+                            NORNERIO.Standard.PDF.Functions.AddPDFText(_Doc, " ", HorizontalAlignment.Center, 0, "Helvetica", 8, 0, NORNERIO.Standard.PDF.Enums.FontStyle.NORMAL)
                         End If
                     Next b
 
@@ -1042,7 +1042,7 @@ Public Class clsFFHPDFExport
                         End If
                     End If
 
-                    oTable = NORNERIO.Standard.PDF.Functions.AddPDFPTable(b, 100, TableColumnWidths, 1, HorizontalAlignment.Left, VerticalAlignment.Top, 0, 0, True, True)
+                    oTable = NORNERIO.Standard.PDF.Functions.CreatePDFPTable(b, 100, TableColumnWidths, 1, HorizontalAlignment.Left, VerticalAlignment.Top, 0, 0, True, True)
                     AddPDFPTableCellText(oTable, "Artname", FontFactory.GetFont("Helvetica", FontSize, iTextSharp.text.Font.BOLD), Color, HorizontalAlignment.Center, VerticalAlignment.Center, TableBorderWidth, 0, -1, 1.1, 1, 1)
                     AddPDFPTableCellText(oTable, "wiss. Artname", FontFactory.GetFont("Helvetica", FontSize, iTextSharp.text.Font.BOLD), Color, HorizontalAlignment.Center, VerticalAlignment.Center, TableBorderWidth, 0, -1, 1.1, 1, 1)
                     AddPDFPTableCellText(oTable, "FFH-Status", FontFactory.GetFont("Helvetica", FontSize, iTextSharp.text.Font.BOLD), Color, HorizontalAlignment.Center, VerticalAlignment.Center, TableBorderWidth, 0, -1, 1.1, 1, 1)
@@ -1115,7 +1115,7 @@ Public Class clsFFHPDFExport
                     Next b
                     If e Then
                         _Doc.Add(oTable)
-                        NORNERIO.Standard.PDF.Functions.AddPDFText(_Doc, " ", HorizontalAlignment.Center, 0, "Helvetica", 8, 0, eFontStyle.FontStyleRegular)
+                        NORNERIO.Standard.PDF.Functions.AddPDFText(_Doc, " ", HorizontalAlignment.Center, 0, "Helvetica", 8, 0, NORNERIO.Standard.PDF.Enums.FontStyle.NORMAL)
                     End If
             End Select
 
@@ -1229,7 +1229,7 @@ Public Class clsFFHPDFExport
                     ' was drawn. If species 0 has no assessments, the first block that is drawn
                     ' still gets one.
                     If o > 0 Then
-                        NORNERIO.Standard.PDF.Functions.AddPDFText(_Doc, " ", HorizontalAlignment.Center, 0, "Helvetica", 8, 0, eFontStyle.FontStyleRegular)
+                        NORNERIO.Standard.PDF.Functions.AddPDFText(_Doc, " ", HorizontalAlignment.Center, 0, "Helvetica", 8, 0, NORNERIO.Standard.PDF.Enums.FontStyle.NORMAL)
                     End If
 
                     Gruppe = Ortsdaten.Arten(o).DisplayText
@@ -1241,7 +1241,7 @@ Public Class clsFFHPDFExport
                             ' only reaches the document through the overall row at the end of the
                             ' species. KeepTogether is off so a long species can break across
                             ' pages.
-                            oTable = NORNERIO.Standard.PDF.Functions.AddPDFPTable(4, 100, TableColumnWidths, 1, HorizontalAlignment.Left, VerticalAlignment.Top, 0, 0, True, True)
+                            oTable = NORNERIO.Standard.PDF.Functions.CreatePDFPTable(4, 100, TableColumnWidths, 1, HorizontalAlignment.Left, VerticalAlignment.Top, 0, 0, True, True)
                             oTable.KeepTogether = False
                     End Select
 
@@ -1257,12 +1257,12 @@ Public Class clsFFHPDFExport
                                     ' In Vollstaendig the group title goes into a table of its own
                                     ' and each criterion follows in a separate KeepTogether table.
                                     ' A page break can fall between criteria but never inside one.
-                                    oTable = NORNERIO.Standard.PDF.Functions.AddPDFPTable(3, 100, TableColumnWidths, 1, HorizontalAlignment.Left, VerticalAlignment.Top, 0, 0, True, True)
+                                    oTable = NORNERIO.Standard.PDF.Functions.CreatePDFPTable(3, 100, TableColumnWidths, 1, HorizontalAlignment.Left, VerticalAlignment.Top, 0, 0, True, True)
                                     AddPDFPTableCellText(oTable, Gruppe, FontFactory.GetFont("Helvetica", FontSize, iTextSharp.text.Font.BOLD), System.Drawing.Color.Empty, HorizontalAlignment.Left, VerticalAlignment.Center, TableBorderWidth, 0, 0, 1.1, 3, 1)
                                     AddPDFPTableCellText(oTable, " ", FontFactory.GetFont("Helvetica", FontSize, iTextSharp.text.Font.BOLD), System.Drawing.Color.Empty, HorizontalAlignment.Left, VerticalAlignment.Center, TableBorderWidth, 0, 0, 1.1, 3, 1)
                                     _Doc.Add(oTable)
                                     For i = 0 To bs.Count(GruppenID, False) - 1
-                                        oTable = NORNERIO.Standard.PDF.Functions.AddPDFPTable(3, 100, TableColumnWidths, 1, HorizontalAlignment.Left, VerticalAlignment.Top, 0, 0, True, True)
+                                        oTable = NORNERIO.Standard.PDF.Functions.CreatePDFPTable(3, 100, TableColumnWidths, 1, HorizontalAlignment.Left, VerticalAlignment.Top, 0, 0, True, True)
                                         oTable.KeepTogether = True
                                         b = bs.Item(GruppenID, i, False)
                                         ' A Bewertung below 1 means no grade was given. The
@@ -1301,7 +1301,7 @@ Public Class clsFFHPDFExport
                                     ' above 0 and it has a criterion text.
                                     b = bs.Item(GruppenID, 0, True)
                                     If b.Bewertung > 0 Then
-                                        oTable = NORNERIO.Standard.PDF.Functions.AddPDFPTable(3, 100, TableColumnWidths, 1, HorizontalAlignment.Left, VerticalAlignment.Top, 0, 0, True, True)
+                                        oTable = NORNERIO.Standard.PDF.Functions.CreatePDFPTable(3, 100, TableColumnWidths, 1, HorizontalAlignment.Left, VerticalAlignment.Top, 0, 0, True, True)
                                         If b.Kriterium.Trim <> "" Then
                                             AddPDFPTableCellText(oTable, b.Kriterium, FontFactory.GetFont("Helvetica", FontSize, iTextSharp.text.Font.ITALIC), System.Drawing.Color.Empty, HorizontalAlignment.Left, VerticalAlignment.Center, TableBorderWidth, 0, 0.5, 1.1, 2, 1)
                                             Select Case b.Bewertung
@@ -1364,7 +1364,7 @@ Public Class clsFFHPDFExport
                     ' species without assessments out.
                     Case eExportBewertungen.Vollstaendig
                         If bs.HasItems Then
-                            oTable = NORNERIO.Standard.PDF.Functions.AddPDFPTable(3, 100, TableColumnWidths, 1, HorizontalAlignment.Left, VerticalAlignment.Top, 0, 0, True, True)
+                            oTable = NORNERIO.Standard.PDF.Functions.CreatePDFPTable(3, 100, TableColumnWidths, 1, HorizontalAlignment.Left, VerticalAlignment.Top, 0, 0, True, True)
                             Gruppe = "Gesamtbewertung " & Ortsdaten.Arten(o).Art_Wissenschaftlich
                             AddPDFPTableCellText(oTable, Gruppe, FontFactory.GetFont("Helvetica", FontSize, iTextSharp.text.Font.BOLDITALIC), System.Drawing.Color.Empty, HorizontalAlignment.Left, VerticalAlignment.Center, TableBorderWidth, 0, 1, 1.1, 2, 1)
                             Select Case bs.Gesamtbewertung
@@ -1456,7 +1456,7 @@ Public Class clsFFHPDFExport
             ' The page break and the headline only come once at least one photo was found.
             _Doc.NewPage()
 
-            oTable = NORNERIO.Standard.PDF.Functions.AddPDFPTable(1, 100, TableColumnWidths, 0, HorizontalAlignment.Left, VerticalAlignment.Top, 0, 0, True, True)
+            oTable = NORNERIO.Standard.PDF.Functions.CreatePDFPTable(1, 100, TableColumnWidths, 0, HorizontalAlignment.Left, VerticalAlignment.Top, 0, 0, True, True)
             AddPDFPTableCellText(oTable, "Fotodokumentation", FontFactory.GetFont("Helvetica", _HeadlineTextSize, iTextSharp.text.Font.BOLD), System.Drawing.Color.LightGray, HorizontalAlignment.Center, VerticalAlignment.Center, TableCellPadding + 5, 0, 1, 1.1, 1, 1)
             AddPDFPTableCellText(oTable, " ", FontFactory.GetFont("Helvetica", FontSize, iTextSharp.text.Font.BOLD), Color, HorizontalAlignment.Center, VerticalAlignment.Center, TableCellPadding, 0, 0, 1.1, 1, 1)
             _Doc.Add(oTable)

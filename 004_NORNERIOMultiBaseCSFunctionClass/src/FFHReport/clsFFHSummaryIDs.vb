@@ -20,7 +20,7 @@ Class clsFFHSummaryIDs
         Return _SummaryIDs.Count
     End Function
 
-    Public ReadOnly Property Contains(ByVal Kategorie As String) As Boolean
+    Default Public ReadOnly Property Contains(ByVal Kategorie As String) As Boolean
         Get
             Return _SummaryIDs.Contains(Kategorie)
         End Get

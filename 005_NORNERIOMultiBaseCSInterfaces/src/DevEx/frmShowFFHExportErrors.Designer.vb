@@ -54,7 +54,7 @@ Partial Class frmShowFFHExportErrors
         DataGrid_Errors.AllowUserResizeRows = False
         DataGrid_Errors.AppTitle = ""
         DataGrid_Errors.ColumnMinWidth = 80
-        DataGrid_Errors.FilterBarModus = NORNERIO.Standard.Controls.DevEx.GridEx.eFilterBarModus.unspecified
+        DataGrid_Errors.FilterBarModus = NORNERIO.Standard.Controls.DevEx.GridEx.eFilterBarModus.Simple
         DataGrid_Errors.InternContextmenuOnHeaders_Enabled = False
         DataGrid_Errors.InternContextmenuOnHeaders_ShowColumnSchema = False
         DataGrid_Errors.InternContextmenuOnHeaders_ShowColumnSelector = False

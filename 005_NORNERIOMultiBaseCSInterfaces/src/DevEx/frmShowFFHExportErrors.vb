@@ -20,7 +20,7 @@ Public Class frmShowFFHExportErrors
     Private _AppTitle As String = ""
     Private _Heading As String = "Exportfehler"
 
-    Private _ErrorItems As New List(Of clsFunctions.udtCheckFFHItems)
+    Private _ErrorItems As New List(Of NORNERIO.MultiBaseCS.BaseClasses.clsFunctions.udtCheckFFHItems)
     Private _ErrorDataset As DataSet = Nothing
     Private _FileName As String
 #End Region ' Declarations
@@ -177,7 +177,7 @@ Public Class frmShowFFHExportErrors
 
         With DataGrid_Errors
             ' Parameter für den Grid setzen
-            .BreiteAusfuellen = GridEx.eBreiteAusfuellen.singleColumn
+            .BreiteAusfuellen = GridEx.eBreiteAusfuellen.BeiEinerSpalte
             .AllowUserEditColumnPositions = False
             .AllowUserResizeColumns = True
             .AllowUserResizeRows = False

@@ -66,7 +66,7 @@ Partial Class Beobachtung_Fundpunkt
         MapViewer.IsShowRaster = False
         MapViewer.IsShowToolTips = False
         MapViewer.Location = New Point(14, 32)
-        MapViewer.MapFunction = Standard.GIS.MapViewer.eMapFunction.eMapFunction_Fundpunkt_anzeigen
+        MapViewer.MapFunction = Standard.GIS.MapViewer.eMapFunction.Pan
         MapViewer.Name = "MapViewer"
         MapViewer.Size = New Size(490, 73)
         MapViewer.StatusBarVisible = True
@@ -86,7 +86,7 @@ Partial Class Beobachtung_Fundpunkt
         OverViewMap.Caption_Text = ""
         OverViewMap.FileName = ""
         OverViewMap.Fundpunkt_Visible = False
-        OverViewMap.Genauigkeit = BaseClasses.clsEnums.eToleranz_Fundpunktkarte.eTolFP_500m
+        OverViewMap.Genauigkeit = BaseClasses.clsEnums.eToleranz_Fundpunktkarte.genau_100_bis_500_m
         OverViewMap.IsShowContextMenu = False
         OverViewMap.IsShowInfos = False
         OverViewMap.IsShowProgressBar = False
@@ -94,12 +94,12 @@ Partial Class Beobachtung_Fundpunkt
         OverViewMap.IsShowRasterInfo = True
         OverViewMap.Legend_Position = New Point(0, 0)
         OverViewMap.Location = New Point(14, 32)
-        OverViewMap.MapType = BaseClasses.clsEnums.eMapType.Schichtenkarte_Auto
+        OverViewMap.MapType = BaseClasses.clsEnums.eMapType.Fundpunktkarte
         OverViewMap.MaxLayers = 1
         OverViewMap.Name = "OverViewMap"
         OverViewMap.RasterColor = Color.Gray
         OverViewMap.RasterSelectionColor = Color.Red
-        OverViewMap.RasterType = BaseClasses.clsEnums.eRasterType.SecondStreckencode
+        OverViewMap.RasterType = BaseClasses.clsEnums.eRasterType.TK25
         OverViewMap.RasterWidth = 0.5R
         OverViewMap.SelectionColor = Color.Red
         OverViewMap.Size = New Size(490, 73)

@@ -378,7 +378,7 @@ Public Class Briefe_List
                 ' The enum value is the index into Druckbilder: 0 (Fehlt) is the Oeffnen icon and
                 ' 1 (Vorhanden) is Read_16. The row shows whether its PDF still exists on disk,
                 ' not whether it was printed.
-                If File.Exists(Components.clsGlobalFunctions.NZ(e.Wert("Dateipfad"), "")) Then
+                If File.Exists(Standard.Components.clsGlobalFunctions.NZ(e.Wert("Dateipfad"), "")) Then
                     e.Bildnummer = eDruckbild.Vorhanden
                 Else
                     e.Bildnummer = eDruckbild.Fehlt

@@ -381,7 +381,7 @@ Public Class Daten_Info
                 'Ringnummer
                 PropertyGridEx.AddRow("Ringnummer", _Beobachtung.Ringnummer, True, "BatBase", "", True)
                 'Art der Beobachtung
-                PropertyGridEx.AddRow("Art der Beobachtung", _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.FundTypen_ID, CStr(_Beobachtung.ID_FundTyp), clsEnums.eSprache.Fach), True, "BatBase", "", True)
+                PropertyGridEx.AddRow("Art der Beobachtung", _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.FundTyp, CStr(_Beobachtung.ID_FundTyp), clsEnums.eSprache.Original), True, "BatBase", "", True)
             End If
             ' This AddIn adds a second Fundort row in its own group, read from tblGeometrie by
             ' GUID_Ort.
@@ -389,7 +389,7 @@ Public Class Daten_Info
                 'Ringnummer
                 PropertyGridEx.AddRow("Ringnummer", _Beobachtung.RingnummerText, True, "BirdBase", "", True)
                 'Art der Beobachtung
-                PropertyGridEx.AddRow("Art der Beobachtung", _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.FundTypen_ID, CStr(_Beobachtung.ID_FundTyp), clsEnums.eSprache.Fach), True, "BirdBase", "", True)
+                PropertyGridEx.AddRow("Art der Beobachtung", _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.FundTyp, CStr(_Beobachtung.ID_FundTyp), clsEnums.eSprache.Original), True, "BirdBase", "", True)
                 'Fundort
                 If Not GUID_Empty(_Beobachtung.GUID_Ort) Then
                     ' Looked up only when GUID_Ort is set, and runs inside the current database
@@ -470,7 +470,7 @@ Public Class Daten_Info
 
                 'Lesezeichen anlegen
                 If Standard.Components.clsGlobalFunctions.IsGUID(oItem.Tag.ToString) Then
-                    Application.User.UserSettings.BookmarkAdd(oItem.Tag.ToString, NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eBookmarkEntity.Beobachtung)
+                    Application.User.UserSettings.BookmarkAdd(oItem.Tag.ToString, NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eBookmarkEntity.Beobachtungen)
                 End If
 
 

@@ -110,27 +110,27 @@ Public Class FFHLRT_Summary_Selector
         Dim sCaption As String = ""
 
         If Control Is txtLRT Then
-            sCaption = _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.LRTTable)
+            sCaption = CStr(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT))
 
             If sValue.Trim = "" Then sValue = "0"
 
             ' The LRT table is rebuilt when the control has none or the cache no longer holds it.
             ' Otherwise the existing table is reused.
-            If txtLRT.DataTable Is Nothing OrElse Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.LRTTable) Then
+            If txtLRT.DataTable Is Nothing OrElse Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT) Then
                 List.Clear()
                 List.Add(sCaption)
                 With txtLRT
                     .Type = Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.LRTTable, True), _
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT, True), _
                                   sCaption, _
-                                  _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.LRTTable), List)
+                                  CStr(_App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT)), List)
                 End With
             Else
                 List.Clear()
                 List.Add(sCaption)
                 txtLRT.VisibleColumns = List
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtLRT.DataTable, clsComboBoxDatasets.eComboDatasetTyp.LRTTable)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtLRT.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFHLRT)
             End If
             If txtLRT.DisplayMember <> sCaption Then txtLRT.DisplayMember = sCaption
             With txtLRT

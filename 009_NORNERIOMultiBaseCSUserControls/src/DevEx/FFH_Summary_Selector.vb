@@ -117,7 +117,7 @@ Public Class FFH_Summary_Selector
       ' Ein leerer Wert wird als "0" gesetzt, passend zu ID_Art = 0.
       If sValue.Trim = "" Then sValue = "0"
 
-      If txtArt.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.FFHArt) Then
+      If txtArt.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.FFHArten) Then
         ' DataSource ist nicht gesetzt, ....
 
         cols.Clear()
@@ -127,7 +127,7 @@ Public Class FFH_Summary_Selector
           .Type = Standard.Controls.DevEx.FilterTextBox.eType.DropDownList
           .OwnerForm = Me.ParentForm
 
-          .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFHArt, True), sColText, _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFHArt), cols)
+          .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFHArten, True), sColText, _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFHArten), cols)
         End With
 
       Else
@@ -138,7 +138,7 @@ Public Class FFH_Summary_Selector
         txtArt.VisibleColumns = cols
 
         With txtArt
-          _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFHArt)
+          _App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFHArten)
         End With
 
       End If

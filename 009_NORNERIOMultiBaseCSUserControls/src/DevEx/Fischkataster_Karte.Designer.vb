@@ -23,7 +23,7 @@ Partial Class Fischkataster_Karte
     'Das Bearbeiten mit dem Code-Editor ist nicht möglich.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.MapViewer = New NORNERIO.MultiBaseCS.BaseClasses.MapViewer()
+        Me.MapViewer = New NORNERIO.Standard.GIS.MapViewer()
         Me.SuspendLayout()
         '
         'MapViewer
@@ -43,7 +43,7 @@ Partial Class Fischkataster_Karte
         Me.MapViewer.IsShowRaster = False
         Me.MapViewer.IsShowToolTips = False
         Me.MapViewer.Location = New System.Drawing.Point(0, 0)
-        Me.MapViewer.MapFunction = NORNERIO.Standard.GIS.MapViewer.eMapFunction.DrawPolyline
+        Me.MapViewer.MapFunction = NORNERIO.Standard.GIS.MapViewer.eMapFunction.Pan
         Me.MapViewer.Name = "MapViewer"
         Me.MapViewer.Size = New System.Drawing.Size(360, 300)
         Me.MapViewer.StatusBarVisible = False
@@ -61,7 +61,7 @@ Partial Class Fischkataster_Karte
 
     End Sub
 
-    Friend WithEvents MapViewer As NORNERIO.MultiBaseCS.BaseClasses.MapViewer
+    Friend WithEvents MapViewer As NORNERIO.Standard.GIS.MapViewer
 
 End Class
 End Namespace

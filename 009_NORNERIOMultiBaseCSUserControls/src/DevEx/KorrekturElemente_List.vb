@@ -159,7 +159,7 @@ Public Class KorrekturElemente_List
 
     Private Sub InitForm()
         Dim Grid As GridEx
-        Dim Bar As SimpleFilterBar
+        Dim Bar As NORNERIO.Standard.Controls.DevEx.SimpleFilterBar
 
         If _App Is Nothing Then Exit Sub
 
@@ -361,7 +361,7 @@ Public Class KorrekturElemente_List
                             NumLocked += 1
                             Continue For
                         Else
-                            If Not (_App.User.HasRights(clsEnums.eUserRights.DeleteRight, NZ(DTR("GUID_User_Daten"), "").ToString, "", NZ(DTR("GUID_Herkunft"), "").ToString)) Then
+                            If Not (_App.User.HasRights(clsEnums.eUserRights.eDelete, NZ(DTR("GUID_User_Daten"), "").ToString, "", NZ(DTR("GUID_Herkunft"), "").ToString)) Then
                                 If Not _App.User.EditKorrekturItems Then
                                     NumNoRights += 1
                                     Continue For
@@ -388,7 +388,7 @@ Public Class KorrekturElemente_List
                             NumLocked += 1
                             Continue For
                         Else
-                            If Not (_App.User.HasRights(clsEnums.eUserRights.EditExpertData, NZ(DTR("GUID_User_Orte"), "").ToString, "", "")) Then
+                            If Not (_App.User.HasRights(clsEnums.eUserRights.eEditOrt, NZ(DTR("GUID_User_Orte"), "").ToString, "", "")) Then
                                 If Not _App.User.EditKorrekturItems Then
                                     NumNoRights += 1
                                     Continue For

@@ -55,8 +55,8 @@ Public Class OverViewMap
 #Region "Private Members"
 
     Private _RasterType As clsEnums.eRasterType = clsEnums.eRasterType.TK25
-    Private _Genauigkeit As clsEnums.eToleranz_Fundpunktkarte = clsEnums.eToleranz_Fundpunktkarte.Raster
-    Private _MapType As clsEnums.eMapType = clsEnums.eMapType.Artkarte
+    Private _Genauigkeit As clsEnums.eToleranz_Fundpunktkarte = clsEnums.eToleranz_Fundpunktkarte.Raster_4tel_Quadrant
+    Private _MapType As clsEnums.eMapType = clsEnums.eMapType.Fundpunktkarte
     ''' <summary>
     ''' False forces every visible layer to be rebuilt on the next RefreshMap. It is set by changes
     ''' to MapType and Genauigkeit.
@@ -171,16 +171,16 @@ Public Class OverViewMap
             ' equality check, so such a request can leave the value unchanged.
             If _App IsNot Nothing Then
                 Select Case _App.Version.AppType
-                    Case Standard.BaseClasses.Enums.eAppType.TransApp
+                    Case clsEnums.eAppType.TransApp
                         Select Case value
-                            Case clsEnums.eMapType.Vorkommenskarte
-                                value = clsEnums.eMapType.Artkarte
-                            Case clsEnums.eMapType.Laufzeitkarte
-                                value = clsEnums.eMapType.Artkarte
-                            Case clsEnums.eMapType.Kartierrasterkarte
-                                value = clsEnums.eMapType.Artkarte
-                            Case clsEnums.eMapType.Fundpunktkarte
-                                value = clsEnums.eMapType.Artkarte
+                            Case clsEnums.eMapType.Zeitraumkarte_Diagramm
+                                value = clsEnums.eMapType.Fundpunktkarte
+                            Case clsEnums.eMapType.Zeitraumkarte_Icons
+                                value = clsEnums.eMapType.Fundpunktkarte
+                            Case clsEnums.eMapType.Anzahl_Beobachtungen
+                                value = clsEnums.eMapType.Fundpunktkarte
+                            Case clsEnums.eMapType.Anzahl_Arten
+                                value = clsEnums.eMapType.Fundpunktkarte
                         End Select
                 End Select
             End If
@@ -190,11 +190,11 @@ Public Class OverViewMap
             _MapType = value
             _MapLayersValid = False
             Select Case value
-                Case clsEnums.eMapType.Kartierrasterkarte, clsEnums.eMapType.Fundpunktkarte, clsEnums.eMapType.Vorkommenskarte, clsEnums.eMapType.Laufzeitkarte
+                Case clsEnums.eMapType.Anzahl_Beobachtungen, clsEnums.eMapType.Anzahl_Arten, clsEnums.eMapType.Zeitraumkarte_Diagramm, clsEnums.eMapType.Zeitraumkarte_Icons
                     ' These map types do not support point precision; Fundpunkt is widened to
                     ' Raumeinheit. The change goes through the Genauigkeit setter and so also
                     ' invalidates the layers.
-                    If Genauigkeit = clsEnums.eToleranz_Fundpunktkarte.Fundpunkt Then Genauigkeit = clsEnums.eToleranz_Fundpunktkarte.Raumeinheit
+                    If Genauigkeit = clsEnums.eToleranz_Fundpunktkarte.genau_bis_100_m Then Genauigkeit = clsEnums.eToleranz_Fundpunktkarte.genau_100_bis_500_m
             End Select
 
             SaveToRegistry()
@@ -211,23 +211,23 @@ Public Class OverViewMap
             ' Before that, any value is stored as given.
             If _App IsNot Nothing Then
                 Select Case _App.Version.AppType
-                    Case Standard.BaseClasses.Enums.eAppType.TransApp
+                    Case clsEnums.eAppType.TransApp
                         Select Case value
                             ' In TransApp the grid-based precisions become Fundpunkt. The map type
                             ' rule below can then widen that to Raumeinheit.
-                            Case clsEnums.eToleranz_Fundpunktkarte.Raster
-                                value = clsEnums.eToleranz_Fundpunktkarte.Fundpunkt
-                            Case clsEnums.eToleranz_Fundpunktkarte.Halbes_MTB
-                                value = clsEnums.eToleranz_Fundpunktkarte.Fundpunkt
-                            Case clsEnums.eToleranz_Fundpunktkarte.MTB
-                                value = clsEnums.eToleranz_Fundpunktkarte.Fundpunkt
+                            Case clsEnums.eToleranz_Fundpunktkarte.Raster_4tel_Quadrant
+                                value = clsEnums.eToleranz_Fundpunktkarte.genau_bis_100_m
+                            Case clsEnums.eToleranz_Fundpunktkarte.Raster_Quadrant
+                                value = clsEnums.eToleranz_Fundpunktkarte.genau_bis_100_m
+                            Case clsEnums.eToleranz_Fundpunktkarte.Raster_MTB
+                                value = clsEnums.eToleranz_Fundpunktkarte.genau_bis_100_m
                         End Select
                 End Select
 
 
                 Select Case MapType
-                    Case clsEnums.eMapType.Kartierrasterkarte, clsEnums.eMapType.Fundpunktkarte, clsEnums.eMapType.Vorkommenskarte, clsEnums.eMapType.Laufzeitkarte
-                        If value = clsEnums.eToleranz_Fundpunktkarte.Fundpunkt Then value = clsEnums.eToleranz_Fundpunktkarte.Raumeinheit
+                    Case clsEnums.eMapType.Anzahl_Beobachtungen, clsEnums.eMapType.Anzahl_Arten, clsEnums.eMapType.Zeitraumkarte_Diagramm, clsEnums.eMapType.Zeitraumkarte_Icons
+                        If value = clsEnums.eToleranz_Fundpunktkarte.genau_bis_100_m Then value = clsEnums.eToleranz_Fundpunktkarte.genau_100_bis_500_m
                 End Select
 
             End If
@@ -514,7 +514,7 @@ Public Class OverViewMap
             If _Raster_FeatureSet Is Nothing Then
                 Select Case RasterType
                     ' TK10 uses the LAEA 10 grid; every other raster type uses TK25.
-                    Case clsEnums.eRasterType.TK10
+                    Case clsEnums.eRasterType.LAEA10
                         _Raster_FeatureSet = clsDesktopFunctions.GetLAEA10Features(_Bundesland.Bundesland, Map_PROJ4)
                     Case Else
                         _Raster_FeatureSet = clsDesktopFunctions.GetTK25Features(_Bundesland.Bundesland, Map_PROJ4, 0, False)
@@ -1014,11 +1014,11 @@ Public Class OverViewMap
 
     Private Function GetLayerImage(ByVal LayerKey As String) As System.Drawing.Image
         Select Case MapType
+            Case clsEnums.eMapType.Anzahl_Arten
+                Return _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.MarkierungKlein_Kreis_fehlt)
+            Case clsEnums.eMapType.Anzahl_Beobachtungen
+                Return _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.MarkierungKlein_Kreis_fehlt)
             Case clsEnums.eMapType.Fundpunktkarte
-                Return _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.MarkierungKlein_Kreis_fehlt)
-            Case clsEnums.eMapType.Kartierrasterkarte
-                Return _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.MarkierungKlein_Kreis_fehlt)
-            Case clsEnums.eMapType.Artkarte
                 If IO.File.Exists(LayerProperties(LayerKey).Icon_File) Then
                     Dim tmp As Image = Image.FromFile(LayerProperties(LayerKey).Icon_File)
                     ' The layer symbol is drawn at 13×13 with a 2 px offset into a 16×16 bitmap,
@@ -1039,11 +1039,11 @@ Public Class OverViewMap
 
                     Return tmpOut
                 End If
-            Case clsEnums.eMapType.Vorkommenskarte
+            Case clsEnums.eMapType.Zeitraumkarte_Diagramm
                 Return _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.MarkierungKlein_Gleichseitiges_Dreieck_fehlt)
-            Case clsEnums.eMapType.Laufzeitkarte
+            Case clsEnums.eMapType.Zeitraumkarte_Icons
                 Return _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.MarkierungKlein_Gleichseitiges_Dreieck_fehlt)
-            Case clsEnums.eMapType.Sonderkarte_1
+            Case clsEnums.eMapType.Nachweissicherheit
                 Return _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.Raster_fehlt)
             Case Else
                 Return Nothing
@@ -1120,16 +1120,14 @@ Public Class OverViewMap
                 Return 18
             Case RessourcenFiles.eFundpunkteSize.Size_20
                 Return 20
-            Case RessourcenFiles.eFundpunkteSize.Size_22
-                Return 22
-            Case RessourcenFiles.eFundpunkteSize.Size_26
-                Return 26
-            Case RessourcenFiles.eFundpunkteSize.Size_30
-                Return 30
-            Case RessourcenFiles.eFundpunkteSize.Size_34
-                Return 34
-            Case RessourcenFiles.eFundpunkteSize.Size_38
-                Return 38
+            Case RessourcenFiles.eFundpunkteSize.Size_24
+                Return 24
+            Case RessourcenFiles.eFundpunkteSize.Size_28
+                Return 28
+            Case RessourcenFiles.eFundpunkteSize.Size_32
+                Return 32
+            Case RessourcenFiles.eFundpunkteSize.Size_36
+                Return 36
             Case Else
                 Return 14
         End Select
@@ -1188,9 +1186,9 @@ Public Class OverViewMap
 
         Try
             Select Case MapType
-                Case clsEnums.eMapType.Vorkommenskarte, clsEnums.eMapType.Laufzeitkarte
+                Case clsEnums.eMapType.Zeitraumkarte_Diagramm, clsEnums.eMapType.Zeitraumkarte_Icons
                     Return OverviewMap.GetZeitraumLegende(LayerKey, tmpSchriftart, LayerProperties(LayerKey).Diagramm_Farbe, MapType, 96)
-                Case clsEnums.eMapType.Sonderkarte_1
+                Case clsEnums.eMapType.Nachweissicherheit
                     Return OverviewMap.GetNachweissicherheitLegende(LayerKey, tmpSchriftart, 96)
                 Case Else
                     Return Nothing
@@ -1542,7 +1540,7 @@ Public Class OverViewMap
 
 
         Select Case RasterType
-            Case clsEnums.eRasterType.TK10
+            Case clsEnums.eRasterType.LAEA10
                 _Selection_RasterItem = _App.NetObjects.GISFunctions.GetLAEA10Item(ID_Raster)
             Case Else
                 _Selection_RasterItem = _App.NetObjects.GISFunctions.GetTK25Item(ID_Raster)
@@ -1808,7 +1806,7 @@ Public Class OverViewMap
             ' It uses the layer's legend font, and the base image's horizontal resolution as DPI
             ' so the sizes match the map.
             For Each tmpChartLayerKey In OverviewMap.LayerKeys
-                If MapType = clsEnums.eMapType.Vorkommenskarte And LayerVisible(tmpChartLayerKey) Then
+                If MapType = clsEnums.eMapType.Zeitraumkarte_Diagramm And LayerVisible(tmpChartLayerKey) Then
                     tmpImage = OverviewMap.GetZeitraumLegende(tmpChartLayerKey, LayerProperties(tmpChartLayerKey).Schriftart_Legende, LayerProperties(tmpChartLayerKey).Diagramm_Farbe, MapType, CInt(_GeoImage.Image.HorizontalResolution))
                     If tmpImage Is Nothing Then
                         Return False
@@ -1822,7 +1820,7 @@ Public Class OverViewMap
                     End If
                 End If
 
-                If MapType = clsEnums.eMapType.Laufzeitkarte And LayerVisible(tmpChartLayerKey) Then
+                If MapType = clsEnums.eMapType.Zeitraumkarte_Icons And LayerVisible(tmpChartLayerKey) Then
                     tmpImage = OverviewMap.GetZeitraumLegende(tmpChartLayerKey, LayerProperties(tmpChartLayerKey).Schriftart_Legende, LayerProperties(tmpChartLayerKey).Diagramm_Farbe, MapType, CInt(_GeoImage.Image.HorizontalResolution))
                     If tmpImage Is Nothing Then
                         Return False
@@ -1836,7 +1834,7 @@ Public Class OverViewMap
                     End If
                 End If
 
-                If MapType = clsEnums.eMapType.Sonderkarte_1 And LayerVisible(tmpChartLayerKey) Then
+                If MapType = clsEnums.eMapType.Nachweissicherheit And LayerVisible(tmpChartLayerKey) Then
                     tmpImage = OverviewMap.GetNachweissicherheitLegende(tmpChartLayerKey, LayerProperties(tmpChartLayerKey).Schriftart_Legende, CInt(_GeoImage.Image.HorizontalResolution))
                     If tmpImage Is Nothing Then
                         Return False
@@ -2150,11 +2148,11 @@ Public Class OverViewMap
     Private Sub ContextMenu_Vorbereiten()
         ' Layer handling and legend entries are offered only to application types ordered above
         ' TransApp. The legend entries also need a legend built by the last refresh.
-        _Menue.Eintrag(cMenu_Layer).Visible = _App.Version.AppType > Standard.BaseClasses.Enums.eAppType.TransApp
-        _Menue.Eintrag(cMenu_ExportSaveLegend).Visible = _App.Version.AppType > Standard.BaseClasses.Enums.eAppType.TransApp AndAlso _Legend IsNot Nothing
-        _Menue.TrennerZeigen(cMenu_Export_Seperator, _App.Version.AppType > Standard.BaseClasses.Enums.eAppType.TransApp AndAlso _Legend IsNot Nothing)
-        _Menue.Eintrag(cMenu_Change_Legende_Position).Visible = _App.Version.AppType > Standard.BaseClasses.Enums.eAppType.TransApp AndAlso _Legend IsNot Nothing
-        _Menue.TrennerZeigen(cMenu_Layer_Seperator, _App.Version.AppType > Standard.BaseClasses.Enums.eAppType.TransApp)
+        _Menue.Eintrag(cMenu_Layer).Visible = _App.Version.AppType > clsEnums.eAppType.TransApp
+        _Menue.Eintrag(cMenu_ExportSaveLegend).Visible = _App.Version.AppType > clsEnums.eAppType.TransApp AndAlso _Legend IsNot Nothing
+        _Menue.TrennerZeigen(cMenu_Export_Seperator, _App.Version.AppType > clsEnums.eAppType.TransApp AndAlso _Legend IsNot Nothing)
+        _Menue.Eintrag(cMenu_Change_Legende_Position).Visible = _App.Version.AppType > clsEnums.eAppType.TransApp AndAlso _Legend IsNot Nothing
+        _Menue.TrennerZeigen(cMenu_Layer_Seperator, _App.Version.AppType > clsEnums.eAppType.TransApp)
 
         _Menue.Eintrag(cMenu_Change_Caption).Enabled = True
         _Menue.Eintrag(cMenu_Change_Caption_Position).Enabled = Caption_Text.Trim <> ""

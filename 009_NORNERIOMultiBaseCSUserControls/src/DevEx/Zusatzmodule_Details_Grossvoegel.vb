@@ -190,7 +190,7 @@ Public Class Zusatzmodule_Details_Grossvoegel
                 End If
             End If
 
-            Using f As New NORNERIO.MultiBaseCS.UserControls.DevEx.frmEditOrtDetail
+            Using f As New NORNERIO.MultiBaseCS.UserControls.frmEditOrtDetail
 
                 f.Application = _App
                 f.Add_GUID_Ort(GUID_Ort)

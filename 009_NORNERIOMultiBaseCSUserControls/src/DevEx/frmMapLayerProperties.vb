@@ -41,7 +41,7 @@ Public Class frmMapLayerProperties
     Private WithEvents _LayerProperties As clsOverviewMapLayerProperties = Nothing
     Private _LayerPropertiesMap As clsMapOverlay = Nothing
 
-    Public Property MapType As clsEnums.eMapType = eMapType.Overview
+    Public Property MapType As clsEnums.eMapType = eMapType.Fundpunktkarte
 
 
     Public Property LayerProperties As clsOverviewMapLayerProperties

@@ -36,12 +36,12 @@ Namespace DevEx
         End Property
 
         ''' <summary>
-        ''' True, wenn der eingegebene Pfad besteht (Verzeichnis bzw. Datei; beim Speichern das Zielverzeichnis).
+        ''' True, wenn das Feld leer ist (Pflichtfelder prüfen die Aufrufer vorher) oder der eingegebene Pfad besteht (Verzeichnis bzw. Datei; beim Speichern das Zielverzeichnis).
         ''' Sonst Meldung (falls angegeben), Fokus ins Feld und False.
         ''' </summary>
         Public Function PfadGueltig(Meldung As String, Optional Titel As String = "", Optional Hinweis As String = "") As Boolean
             Dim Pfad As String = If(Value, "").Trim
-            Dim Gueltig As Boolean = False
+            Dim Gueltig As Boolean = (Pfad = "")
             If Pfad <> "" Then
                 Select Case Type
                     Case eType.FolderSelect : Gueltig = Directory.Exists(Pfad)

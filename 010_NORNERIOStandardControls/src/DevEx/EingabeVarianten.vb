@@ -5,6 +5,14 @@ Namespace DevEx
     ''' </summary>
     Public Class FilterTextBox
         Inherits NORNERIO.Standard.Controls.FilterTextBox
+        Implements System.ComponentModel.ISupportInitialize
+
+        ''' <summary>Die DevEx-Designer rahmen das Feld mit BeginInit/EndInit ein.</summary>
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
     End Class
 
     ''' <summary>

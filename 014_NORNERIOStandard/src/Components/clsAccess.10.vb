@@ -385,7 +385,7 @@ Namespace Components
                     End If
 
 
-                Case ".sqlite", ".gpkg", ".db3", ".db", ".sqlite3"
+                Case ".sqlite", ".gpkg", ".db3", ".db", ".sqlite3", ".gmdb"
 
                     If UseOLEDB Then
                         Return Nothing

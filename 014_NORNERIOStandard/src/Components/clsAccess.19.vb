@@ -21,7 +21,7 @@ Partial Public Class clsAccess
 
 #Region "Datenbank anlegen"
 
-    Public Sub CreateDatabase(ByVal FileName As String, Optional ByVal DBMS As NORNERIO.Standard.BaseClasses.Enums.eDBMS = Nothing, Optional ByVal Password As String = "")
+    Public Function CreateDatabase(ByVal FileName As String, Optional ByVal DBMS As NORNERIO.Standard.BaseClasses.Enums.eDBMS = Nothing, Optional ByVal Password As String = "") As Boolean
         ' Any existing file at FileName is deleted before the database type is chosen. A call
         ' whose name and DBMS match none of the branches below therefore leaves no file at all and
         ' raises no error.
@@ -51,7 +51,7 @@ Partial Public Class clsAccess
                     conNEW?.Open()
                     conNEW?.Close()
                 End Using
-                Return
+                Return True
             End If
         End If
 
@@ -63,7 +63,7 @@ Partial Public Class clsAccess
             myDbf.Write(FileName, dBASE.NET.DbfVersion.Unknown)
             ' If the write left no file, control falls through to the Access check.
             If System.IO.File.Exists(FileName) Then
-                Return
+                Return True
             End If
         End If
 
@@ -110,11 +110,11 @@ Partial Public Class clsAccess
                 connS?.Dispose()
                 connS = Nothing
             End If
-            ' This return runs whether or not a file was produced, so the caller gets no sign of
-            ' success or failure.
-            Return
+            ' The result tells the caller whether a file was produced.
+            Return System.IO.File.Exists(FileName)
         End If
-    End Sub
+        Return False
+    End Function
 
 #End Region
 

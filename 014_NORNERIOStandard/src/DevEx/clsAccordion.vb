@@ -292,6 +292,8 @@ Public Class clsAccordion
 
 End Class
 
+' NORNERIO.Standard.DevEx.clsContextMenu stands in 010 (the fuller copy, which 014 and 009 use); this repeat stays out of the build.
+#If False Then
 Public Class clsContextMenu
 
     Private _ContextMenu As Menu.DXPopupMenu
@@ -349,5 +351,6 @@ Public Class clsContextMenu
         Return Nothing
     End Function
 End Class
+#End If
 
 End Namespace

@@ -53,6 +53,18 @@ Public Class frmShowDataBaseLogs
     ''' </summary>
     Private Shared _LogBilder As ImageList = Nothing
 
+    ''' <summary>The images in the order of eLogBild.</summary>
+    Private Shared Function LogBilder() As ImageList
+        If _LogBilder Is Nothing Then
+            Dim res As New clsRessourcen
+            _LogBilder = New ImageList With {.ColorDepth = ColorDepth.Depth32Bit}
+            For Each Bild In {eIcons16.Warning, eIcons16.Fehler, eIcons16.User, eIcons16.Information, eIcons16.Info}
+                _LogBilder.Images.Add(res.GetImage(Bild))
+            Next
+        End If
+        Return _LogBilder
+    End Function
+
 #End Region
 
 #Region "Eigenschaftsprozeduren"
@@ -164,10 +176,10 @@ Public Class frmShowDataBaseLogs
         ArtHinzufuegen("Alle Ereignisse", -1, eLogBild.Sonstiges)
         ' -1 is not an eLogType member. It reaches FillDataGridLogs as "all types" through its
         ' Case Else.
-        ArtHinzufuegen("Benutzeranmeldung", eLogType.Anmeldung, eLogBild.Anmeldung)
+        ArtHinzufuegen("Benutzeranmeldung", eLogType.LoginUser, eLogBild.Anmeldung)
         ArtHinzufuegen("Informationen", eLogType.Information, eLogBild.Information)
-        ArtHinzufuegen("Warnmeldungen", eLogType.Warnung, eLogBild.Warnung)
-        ArtHinzufuegen("Fehlermeldungen", eLogType.Fehler, eLogBild.Fehler)
+        ArtHinzufuegen("Warnmeldungen", eLogType.Alert, eLogBild.Warnung)
+        ArtHinzufuegen("Fehlermeldungen", eLogType.ErrorMsg, eLogBild.Fehler)
 
     End Sub
 
@@ -262,14 +274,14 @@ Public Class frmShowDataBaseLogs
             ' Fehleranalyse entries, and Information also fetches Hinweis entries. VB's & turns
             ' each enum member into its number, so the filter is a comma list of numbers such as
             ' "a,b".
-            Case eLogType.Anmeldung : filter = eLogType.Anmeldung & "," & eLogType.Fehleranalyse
-            Case eLogType.Information : filter = eLogType.Information & "," & eLogType.Hinweis
-            Case eLogType.Warnung : filter = CStr(eLogType.Warnung)
-            Case eLogType.Fehler : filter = CStr(eLogType.Fehler)
+            Case eLogType.LoginUser : filter = eLogType.LoginUser & "," & eLogType.LoginError
+            Case eLogType.Information : filter = eLogType.Information & "," & eLogType.UpdateInfo
+            Case eLogType.Alert : filter = CStr(eLogType.Alert)
+            Case eLogType.ErrorMsg : filter = CStr(eLogType.ErrorMsg)
             ' This branch handles -1 ("Alle Ereignisse") and any value not listed above. Only
             ' these six types are ever queried, so rows with any other ID_Type never appear.
-            Case Else : filter = eLogType.Information & "," & eLogType.Hinweis & "," & eLogType.Fehleranalyse & "," &
-                               eLogType.Anmeldung & "," & eLogType.Warnung & "," & eLogType.Fehler
+            Case Else : filter = eLogType.Information & "," & eLogType.UpdateInfo & "," & eLogType.LoginError & "," &
+                               eLogType.LoginUser & "," & eLogType.Alert & "," & eLogType.ErrorMsg
         End Select
 
         ' Die Datenbestand eintragen
@@ -285,12 +297,12 @@ Public Class frmShowDataBaseLogs
             ' CInt throws if ID_Type is DBNull. Fehleranalyse uses the error image, even though it
             ' is listed under Benutzeranmeldung.
             Select Case CInt(ds.Tables(0).Rows(z)("ID_Type"))
-                Case CInt(eLogType.Warnung) : dr("Img") = eLogBild.Warnung
-                Case CInt(eLogType.Fehler) : dr("Img") = eLogBild.Fehler
-                Case CInt(eLogType.Anmeldung) : dr("Img") = eLogBild.Anmeldung
-                Case CInt(eLogType.Fehleranalyse) : dr("Img") = eLogBild.Fehler
+                Case CInt(eLogType.Alert) : dr("Img") = eLogBild.Warnung
+                Case CInt(eLogType.ErrorMsg) : dr("Img") = eLogBild.Fehler
+                Case CInt(eLogType.LoginUser) : dr("Img") = eLogBild.Anmeldung
+                Case CInt(eLogType.LoginError) : dr("Img") = eLogBild.Fehler
                 Case CInt(eLogType.Information) : dr("Img") = eLogBild.Information
-                Case CInt(eLogType.Hinweis) : dr("Img") = eLogBild.Information
+                Case CInt(eLogType.UpdateInfo) : dr("Img") = eLogBild.Information
                 Case Else : dr("Img") = eLogBild.Sonstiges
             End Select
             ' Date and time come from the same Date value and are split into two columns. CDate
@@ -312,9 +324,9 @@ Public Class frmShowDataBaseLogs
             .IsSetColumnsPosition = True
             .IsSetColumnsWidth = True
             .IsSetVisibleColumns = False
-            .BreiteAusfuellen = GridEx.eBreiteAusfuellen.LetzteSichtbare
-            .BildlaufSenkrecht = GridEx.eBildlauf.Always
-            .BildlaufWaagerecht = GridEx.eBildlauf.Always
+            .BreiteAusfuellen = GridEx.eBreiteAusfuellen.BeiEinerSpalte
+            .BildlaufSenkrecht = GridEx.eBildlauf.Immer
+            .BildlaufWaagerecht = GridEx.eBildlauf.Immer
             .AllowUserResizeRows = False
             .AllowUserResizeColumns = True
             .AllowUserEditColumnPositions = True
@@ -338,10 +350,10 @@ Public Class frmShowDataBaseLogs
 
         ' Die Titelbezeichnung setzen
         Select Case mShowLogType
-            Case eLogType.Anmeldung : GruppeEreignisse.Text = "Benutzeranmeldung"
+            Case eLogType.LoginUser : GruppeEreignisse.Text = "Benutzeranmeldung"
             Case eLogType.Information : GruppeEreignisse.Text = "Informationen"
-            Case eLogType.Warnung : GruppeEreignisse.Text = "Warnmeldungen"
-            Case eLogType.Fehler : GruppeEreignisse.Text = "Fehlermeldungen"
+            Case eLogType.Alert : GruppeEreignisse.Text = "Warnmeldungen"
+            Case eLogType.ErrorMsg : GruppeEreignisse.Text = "Fehlermeldungen"
             Case Else : GruppeEreignisse.Text = "Alle Ereignisse"
         End Select
 
