@@ -211,6 +211,9 @@ Partial Class ctlActions
         cboDefaultBeobachter.TagExt = Nothing
         cboDefaultBeobachter.TextBorderColor = Nothing
         cboDefaultBeobachter.Ticks = 0L
+        cboDefaultBeobachter.DataSource = Nothing
+        cboDefaultBeobachter.NullText = ""
+        cboDefaultBeobachter.SearchMode = DevExpress.XtraEditors.Controls.SearchMode.AutoSearch
         cboDefaultBeobachter.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         cboDefaultBeobachter.Value = ""
         cboDefaultBeobachter.ValueMember = ""
@@ -256,6 +259,9 @@ Partial Class ctlActions
         cboDefaultBestimmer.TagExt = Nothing
         cboDefaultBestimmer.TextBorderColor = Nothing
         cboDefaultBestimmer.Ticks = 0L
+        cboDefaultBestimmer.DataSource = Nothing
+        cboDefaultBestimmer.NullText = ""
+        cboDefaultBestimmer.SearchMode = DevExpress.XtraEditors.Controls.SearchMode.AutoSearch
         cboDefaultBestimmer.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         cboDefaultBestimmer.Value = ""
         cboDefaultBestimmer.ValueMember = ""
@@ -301,6 +307,9 @@ Partial Class ctlActions
         cboDefaultHerkunft.TagExt = Nothing
         cboDefaultHerkunft.TextBorderColor = Nothing
         cboDefaultHerkunft.Ticks = 0L
+        cboDefaultHerkunft.DataSource = Nothing
+        cboDefaultHerkunft.NullText = ""
+        cboDefaultHerkunft.SearchMode = DevExpress.XtraEditors.Controls.SearchMode.AutoSearch
         cboDefaultHerkunft.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
         cboDefaultHerkunft.Value = ""
         cboDefaultHerkunft.ValueMember = ""

@@ -13,6 +13,29 @@ Namespace DevEx
 
         Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
         End Sub
+
+        ''' <summary>Die Liste des Feldes (eine DataTable).</summary>
+        Public Property DataSource As Object
+            Get
+                Return DataTable
+            End Get
+            Set(value As Object)
+                DataTable = TryCast(value, DataTable)
+            End Set
+        End Property
+
+        ''' <summary>Der Hinweistext im leeren Feld.</summary>
+        Public Property NullText As String
+            Get
+                Return WatermarkText
+            End Get
+            Set(value As String)
+                WatermarkText = value
+            End Set
+        End Property
+
+        ''' <summary>Die Suche des Feldes läuft immer über den Filter der Liste; der Wert wird nur gehalten.</summary>
+        Public Property SearchMode As DevExpress.XtraEditors.Controls.SearchMode
     End Class
 
     ''' <summary>
