@@ -59,9 +59,9 @@ Public Class frmAssiDeleteItem
 
 		' The same 58x58 icon is used as image, error image and initial image, so it fits inside
 		' the 61x61 bordered box.
-		PictureBox.ErrorImage = _App.NetObjects.RessourcenFiles.GetImage(eIcons64.Spiral, 58, 58)
-		PictureBox.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons64.Spiral, 58, 58)
-		PictureBox.InitialImage = _App.NetObjects.RessourcenFiles.GetImage(eIcons64.Spiral, 58, 58)
+		PictureBox.ErrorImage = _App.NetObjects.RessourcenFiles.GetImage(eIcons64.garbage_warning, 58, 58)
+		PictureBox.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons64.garbage_warning, 58, 58)
+		PictureBox.InitialImage = _App.NetObjects.RessourcenFiles.GetImage(eIcons64.garbage_warning, 58, 58)
 
 		' The only page is also the last page, so Finish must be usable from the start.
 		WizardControl.FinishButton.Enabled = True
@@ -194,7 +194,7 @@ Public Class frmAssiDeleteItem
 			Select Case _App.Database.DBMS
 				Case eDBMS.eAccess
 					_ListSearch_SQL = "SELECT GUID_Beobachter,Beobachter,Ort,Bemerkung FROM tblBeobachter WHERE NOT GUID_Beobachter IN (" & GUIDs.ToString & ") AND Flag_Deleted=0 AND Flag_Visible=1 AND NOT Beobachter IS NULL ORDER BY Beobachter"
-				Case eDBMS.SqlServer
+				Case eDBMS.eSQLServer
 					_ListSearch_SQL = "SELECT GUID_Beobachter,Beobachter,Ort,Bemerkung FROM tblBeobachter WHERE NOT GUID_Beobachter IN (" & GUIDs.ToString & ") AND Flag_Deleted=0 AND Flag_Visible=1 AND NOT COALESCE(Beobachter,'')='' ORDER BY Beobachter"
 				Case Else
 					_ListSearch_SQL = "SELECT GUID_Beobachter,Beobachter,Ort,Bemerkung FROM tblBeobachter WHERE NOT GUID_Beobachter IN (" & GUIDs.ToString & ") AND Flag_Deleted=0 AND Flag_Visible=1 AND NOT ISNULL(Beobachter,'')='' ORDER BY Beobachter"
@@ -242,7 +242,7 @@ Public Class frmAssiDeleteItem
 			Select Case _App.Database.DBMS
 				Case eDBMS.eAccess
 					_ListSearch_SQL = "SELECT GUID_Herkunft,Herkunft,Bemerkung FROM tblHerkunft WHERE NOT GUID_Herkunft IN (" & GUIDs.ToString & ") AND Flag_Deleted=0 AND Flag_Visible=1 AND NOT Herkunft IS NULL ORDER BY Herkunft"
-				Case eDBMS.SqlServer
+				Case eDBMS.eSQLServer
 					_ListSearch_SQL = "SELECT GUID_Herkunft,Herkunft,Bemerkung FROM tblHerkunft WHERE NOT GUID_Herkunft IN (" & GUIDs.ToString & ") AND Flag_Deleted=0 AND Flag_Visible=1 AND NOT COALESCE(Herkunft,'')='' ORDER BY Herkunft"
 				Case Else
 					_ListSearch_SQL = "SELECT GUID_Herkunft,Herkunft,Bemerkung FROM tblHerkunft WHERE NOT GUID_Herkunft IN (" & GUIDs.ToString & ") AND Flag_Deleted=0 AND Flag_Visible=1 AND NOT ISNULL(Herkunft,'')='' ORDER BY Herkunft"
@@ -290,7 +290,7 @@ Public Class frmAssiDeleteItem
 			Select Case _App.Database.DBMS
 				Case eDBMS.eAccess
 					_ListSearch_SQL = "SELECT GUID_Atlas,Atlas,Bemerkung FROM tblAtlas WHERE NOT GUID_Atlas IN (" & GUIDs.ToString & ") AND Flag_Deleted=0 AND Flag_Visible=1 AND NOT Atlas IS NULL ORDER BY Atlas"
-				Case eDBMS.SqlServer
+				Case eDBMS.eSQLServer
 					_ListSearch_SQL = "SELECT GUID_Atlas,Atlas,Bemerkung FROM tblAtlas WHERE NOT GUID_Atlas IN (" & GUIDs.ToString & ") AND Flag_Deleted=0 AND Flag_Visible=1 AND NOT COALESCE(Atlas,'')='' ORDER BY Atlas"
 				Case Else
 					_ListSearch_SQL = "SELECT GUID_Atlas,Atlas,Bemerkung FROM tblAtlas WHERE NOT GUID_Atlas IN (" & GUIDs.ToString & ") AND Flag_Deleted=0 AND Flag_Visible=1 AND NOT ISNULL(Atlas,'')='' ORDER BY Atlas"
@@ -336,7 +336,7 @@ Public Class frmAssiDeleteItem
 			Select Case _App.Database.DBMS
 				Case eDBMS.eAccess
 					_ListSearch_SQL = "SELECT GUID_Sammlung,Sammlung,Bemerkung FROM tblSammlung WHERE NOT GUID_Sammlung IN (" & GUIDs.ToString & ") AND Flag_Deleted=0 AND Flag_Visible=1 AND NOT Sammlung IS NULL ORDER BY Sammlung"
-				Case eDBMS.SqlServer
+				Case eDBMS.eSQLServer
 					_ListSearch_SQL = "SELECT GUID_Sammlung,Sammlung,Bemerkung FROM tblSammlung WHERE NOT GUID_Sammlung IN (" & GUIDs.ToString & ") AND Flag_Deleted=0 AND Flag_Visible=1 AND NOT COALESCE(Sammlung,'')='' ORDER BY Sammlung"
 				Case Else
 					_ListSearch_SQL = "SELECT GUID_Sammlung,Sammlung,Bemerkung FROM tblSammlung WHERE NOT GUID_Sammlung IN (" & GUIDs.ToString & ") AND Flag_Deleted=0 AND Flag_Visible=1 AND NOT ISNULL(Sammlung,'')='' ORDER BY Sammlung"
@@ -385,7 +385,7 @@ Public Class frmAssiDeleteItem
 			Select Case _App.Database.DBMS
 				Case eDBMS.eAccess
 					_ListSearch_SQL = "SELECT GUID_Literatur,Titel,Autor,Jahr FROM tblLiteratur WHERE NOT GUID_Literatur IN (" & GUIDs.ToString & ") AND Flag_Deleted=0 AND Flag_Visible=1 AND NOT Titel IS NULL ORDER BY Literatur"
-				Case eDBMS.SqlServer
+				Case eDBMS.eSQLServer
 					_ListSearch_SQL = "SELECT GUID_Literatur,Titel,Autor,Jahr FROM tblLiteratur WHERE NOT GUID_Literatur IN (" & GUIDs.ToString & ") AND Flag_Deleted=0 AND Flag_Visible=1 AND NOT COALESCE(Titel,'')='' ORDER BY Literatur"
 				Case Else
 					_ListSearch_SQL = "SELECT GUID_Literatur,Titel,Autor,Jahr FROM tblLiteratur WHERE NOT GUID_Literatur IN (" & GUIDs.ToString & ") AND Flag_Deleted=0 AND Flag_Visible=1 AND NOT ISNULL(Titel,'')='' ORDER BY Literatur"
@@ -485,7 +485,7 @@ Public Class frmAssiDeleteItem
 	''' </summary>
 	Private Sub txtReplace_ButtonClick() Handles txtReplace.ButtonClick
 
-		Dim ListSearch As New NORNERIO.Standard.Components.Forms.frmListSearch("", "")
+		Dim ListSearch As New NORNERIO.Standard.Components.Forms.DevEx.frmListSearch("", "")
 		Dim GUID As String
 		Dim DT As Data.DataSet
 

@@ -18,18 +18,18 @@ Public Class frmAssiDeleteOrt
 
 #Region " Private Properties "
     ''' <summary>
-    ''' Returns the location picker registered in _App.Objects under eObjects.SearchOrte, creating
+    ''' Returns the location picker registered in _App.Objects under eObjects.SearchOrt, creating
     ''' and registering it only if none exists yet. The filters are reset on every access, so
     ''' settings left on the registered instance by earlier use do not carry over.
     ''' </summary>
     Private ReadOnly Property SearchOrte() As frmSearchOrte
         Get
             If _frmSearchOrte Is Nothing Then
-                If Not _App.Objects.Exists(eObjects.SearchOrte) Then
+                If Not _App.Objects.Exists(eObjects.SearchOrt) Then
                     _frmSearchOrte = New frmSearchOrte(_App, "", "")
-                    _App.Objects.AddObject(eObjects.SearchOrte, _frmSearchOrte)
+                    _App.Objects.AddObject(eObjects.SearchOrt, _frmSearchOrte)
                 End If
-                _frmSearchOrte = CType(_App.Objects.GetObject(eObjects.SearchOrte), frmSearchOrte)
+                _frmSearchOrte = CType(_App.Objects.GetObject(eObjects.SearchOrt), frmSearchOrte)
             End If
 
             With _frmSearchOrte
@@ -92,9 +92,9 @@ Public Class frmAssiDeleteOrt
 
         _App = Application
 
-        PictureBox.ErrorImage = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons64.i8003, 58, 58)
-        PictureBox.Image = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons64.i8003, 58, 58)
-        PictureBox.InitialImage = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons64.i8003, 58, 58)
+        PictureBox.ErrorImage = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons64.garbage_warning, 58, 58)
+        PictureBox.Image = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons64.garbage_warning, 58, 58)
+        PictureBox.InitialImage = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons64.garbage_warning, 58, 58)
 
         With Page_Main
             .Description = "Der zu löschende Ort wird in der Datenbank verwendet." & vbNewLine & "Wie möchten Sie vorgehen?"

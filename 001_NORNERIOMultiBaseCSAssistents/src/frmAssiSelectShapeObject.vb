@@ -75,7 +75,7 @@ Public Class frmAssiSelectShapeObject
         Me.lblElementauswahlStatus.Text = ""
     End Sub
 
-    Private Sub txtShapeFile_FileDialog(ByRef Cancel As Boolean, ByRef DialogType As NORNERIO.Standard.Controls.Eingabe.eDialogType, ByRef Title As String, ByRef FileFilter As String, ByRef FilterIndex As Integer, ByRef FileName As String) Handles txtShapeFile.FileDialog
+    Private Sub txtShapeFile_FileDialog(ByRef Cancel As Boolean, ByRef DialogType As NORNERIO.Standard.Controls.Eingabe.eDialogType, ByRef Title As String, ByRef FileFilter As String, ByRef FilterIndex As Integer, ByRef FileName As String, ByRef OverwritePromt As Boolean) Handles txtShapeFile.FileDialog
         Cancel = False
         ' Opens the dialog at the currently chosen file.
         FileName = Me.txtShapeFile.Value

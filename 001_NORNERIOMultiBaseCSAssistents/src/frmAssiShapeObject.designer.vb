@@ -227,10 +227,10 @@ Partial Class frmAssiShapeObject
     '
     Me.txtShapeFile.AllowedChars = ""
     Me.txtShapeFile.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
-    Me.txtShapeFile.ButtonImage = NORNERIO.Standard.Controls.EingabeStyle.eButtonImage.Dateisuchen
+    Me.txtShapeFile.ButtonImage = NORNERIO.Standard.Controls.EingabeStyle.eButtonImage.Points
     Me.txtShapeFile.ButtonTabStop = False
     Me.txtShapeFile.ButtonToolTip = ""
-    Me.txtShapeFile.CheckListItemsMode = NORNERIO.Standard.Controls.EingabeStyle.eCheckListItemsMode.cListItems
+    Me.txtShapeFile.CheckListItemsMode = NORNERIO.Standard.Controls.EingabeStyle.eCheckListItemsMode.CancelEvent
     Me.txtShapeFile.Datasource = Nothing
     Me.txtShapeFile.DisplayMember = ""
     Me.txtShapeFile.DisplayText = ""
@@ -257,7 +257,7 @@ Partial Class frmAssiShapeObject
     Me.txtShapeFile.TabIndex = 0
     Me.txtShapeFile.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
     Me.txtShapeFile.TextBackColor = System.Drawing.SystemColors.Window
-    Me.txtShapeFile.Type = NORNERIO.Standard.Controls.EingabeStyle.eType.cFile
+    Me.txtShapeFile.Type = NORNERIO.Standard.Controls.EingabeStyle.eType.File
     Me.txtShapeFile.UseSystemPasswortChar = False
     Me.txtShapeFile.Value = ""
     Me.txtShapeFile.ValueMember = ""
@@ -311,7 +311,7 @@ Partial Class frmAssiShapeObject
     Me.cboEPSG.AllowedSystems = ""
     Me.cboEPSG.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
                 Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-    Me.cboEPSG.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystem.eKnownEPSGSystems.cGK31NHN
+    Me.cboEPSG.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Gauß_Krueger_Bessel_3_Streifen
     Me.cboEPSG.IsLabelBold = False
     Me.cboEPSG.IsLabelVisible = False
     Me.cboEPSG.Label = "Referenzsystem"
@@ -380,10 +380,10 @@ Partial Class frmAssiShapeObject
     '
     Me.cboShapeFeldWert.AllowedChars = ""
     Me.cboShapeFeldWert.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
-    Me.cboShapeFeldWert.ButtonImage = NORNERIO.Standard.Controls.EingabeStyle.eButtonImage.Dateisuchen
+    Me.cboShapeFeldWert.ButtonImage = NORNERIO.Standard.Controls.EingabeStyle.eButtonImage.Points
     Me.cboShapeFeldWert.ButtonTabStop = False
     Me.cboShapeFeldWert.ButtonToolTip = ""
-    Me.cboShapeFeldWert.CheckListItemsMode = NORNERIO.Standard.Controls.EingabeStyle.eCheckListItemsMode.cListItems
+    Me.cboShapeFeldWert.CheckListItemsMode = NORNERIO.Standard.Controls.EingabeStyle.eCheckListItemsMode.CancelEvent
     Me.cboShapeFeldWert.Datasource = Nothing
     Me.cboShapeFeldWert.DisplayMember = ""
     Me.cboShapeFeldWert.DisplayText = ""
@@ -410,7 +410,7 @@ Partial Class frmAssiShapeObject
     Me.cboShapeFeldWert.TabIndex = 1
     Me.cboShapeFeldWert.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
     Me.cboShapeFeldWert.TextBackColor = System.Drawing.Color.White
-    Me.cboShapeFeldWert.Type = NORNERIO.Standard.Controls.EingabeStyle.eType.cCombo
+    Me.cboShapeFeldWert.Type = NORNERIO.Standard.Controls.EingabeStyle.eType.DropDownList
     Me.cboShapeFeldWert.UseSystemPasswortChar = False
     Me.cboShapeFeldWert.Value = ""
     Me.cboShapeFeldWert.ValueMember = ""
@@ -419,10 +419,10 @@ Partial Class frmAssiShapeObject
     '
     Me.cboShapeField.AllowedChars = ""
     Me.cboShapeField.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
-    Me.cboShapeField.ButtonImage = NORNERIO.Standard.Controls.EingabeStyle.eButtonImage.Dateisuchen
+    Me.cboShapeField.ButtonImage = NORNERIO.Standard.Controls.EingabeStyle.eButtonImage.Points
     Me.cboShapeField.ButtonTabStop = False
     Me.cboShapeField.ButtonToolTip = ""
-    Me.cboShapeField.CheckListItemsMode = NORNERIO.Standard.Controls.EingabeStyle.eCheckListItemsMode.cListItems
+    Me.cboShapeField.CheckListItemsMode = NORNERIO.Standard.Controls.EingabeStyle.eCheckListItemsMode.CancelEvent
     Me.cboShapeField.Datasource = Nothing
     Me.cboShapeField.DisplayMember = ""
     Me.cboShapeField.DisplayText = ""
@@ -449,7 +449,7 @@ Partial Class frmAssiShapeObject
     Me.cboShapeField.TabIndex = 0
     Me.cboShapeField.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
     Me.cboShapeField.TextBackColor = System.Drawing.Color.White
-    Me.cboShapeField.Type = NORNERIO.Standard.Controls.EingabeStyle.eType.cCombo
+    Me.cboShapeField.Type = NORNERIO.Standard.Controls.EingabeStyle.eType.DropDownList
     Me.cboShapeField.UseSystemPasswortChar = False
     Me.cboShapeField.Value = ""
     Me.cboShapeField.ValueMember = ""

@@ -28,7 +28,7 @@ Public Class frmAssiShapeObject
     End Get
   End Property
 
-  Public ReadOnly Property EPSG() As clsCoordinateSystem.eKnownEPSGSystems
+  Public ReadOnly Property EPSG() As clsCoordinateSystems.eKnownEPSGSystems
     Get
       Return Me.cboEPSG.EPSG
     End Get
@@ -106,7 +106,7 @@ Public Class frmAssiShapeObject
         Return False
       Else
         Try
-          _ShapeFile = Shapefile.OpenFile(Me.txtShapeFile.Value)
+          _ShapeFile = DotSpatial.Data.Shapefile.OpenFile(Me.txtShapeFile.Value)
         Catch ex As Exception
           Me.lblShapeFileStatus.Text = "Shape-Datei kann nicht geöffnet werden."
           Return False
@@ -160,7 +160,7 @@ Public Class frmAssiShapeObject
         If objCoordinateSystem.EPSG > 0 Then
           Me.cboEPSG.EPSG = objCoordinateSystem.EPSG
         Else
-          Me.cboEPSG.EPSG = clsCoordinateSystem.eKnownEPSGSystems.cWGS84
+          Me.cboEPSG.EPSG = clsCoordinateSystems.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84
         End If
 
         '- Weiter / Fertigstellen

@@ -47,7 +47,7 @@ Partial Class GMapViewer
         Me.GMapViewerInt.IsShowRaster = false
         Me.GMapViewerInt.LevelsKeepInMemmory = 1
         Me.GMapViewerInt.Location = New System.Drawing.Point(0, 0)
-        Me.GMapViewerInt.MapFunction = NORNERIO.Standard.GIS.GMapViewer.eMapFunction.Navigate
+        Me.GMapViewerInt.MapFunction = NORNERIO.Standard.GIS.GMapViewer.eMapFunction.Pan
         Me.GMapViewerInt.Name = "GMapViewerInt"
         Me.GMapViewerInt.NoBackgroundMap = false
         Me.GMapViewerInt.Proxy = Nothing
@@ -57,7 +57,7 @@ Partial Class GMapViewer
         Me.GMapViewerInt.StatusBarVisible = true
         Me.GMapViewerInt.TabIndex = 0
         Me.GMapViewerInt.ToolBarVisible = true
-        Me.GMapViewerInt.RasterType = NORNERIO.Standard.GIS.clsFunctions.eRasterType.Farbloses_Bild
+        Me.GMapViewerInt.RasterType = NORNERIO.Standard.GIS.clsFunctions.eRasterType.None
         '
         'GMapViewer
         '

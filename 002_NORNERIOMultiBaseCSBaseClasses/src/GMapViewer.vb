@@ -334,7 +334,7 @@ Public Class GMapViewer
             .IsCacheUsed = Me._App.Map.GMap_IsCacheUsed
             .IsNoCheckWebConnection = Me._App.Optionen.LocalizationSettings.IsNoCheckWebConnection
             .LevelsKeepInMemmory = 0
-            .MapFunction = NORNERIO.Standard.GIS.GMapViewer.eMapFunction.Navigate
+            .MapFunction = NORNERIO.Standard.GIS.GMapViewer.eMapFunction.Pan
             .ExcludeGMapMaps = Me._App.ExcludeGMapMaps
             .BingAPIKey = Me._App.Map.BingMapsAPIKey
             .HereMapAppCode = Me._App.Map.HereAppCode
@@ -446,7 +446,7 @@ Public Class GMapViewer
                     Me.Overlay("Gefaehrdungselement").FillColor = Drawing.Color.FromArgb(130, col.R, col.G, col.B)
                     Me.Overlay("Gefaehrdungselement").LineColor = col
                     Me.Overlay("Gefaehrdungselement").LineWidth = 3
-                    Me.Overlay("Gefaehrdungselement").IconSize = Standard.RessourcenFiles.eFundpunkteSize.small
+                    Me.Overlay("Gefaehrdungselement").IconSize = Standard.RessourcenFiles.eFundpunkteSize.Size_16
                     Me.Overlay("Gefaehrdungselement").DrawPolygonFill = True
                 Case clsEnums.eBiberrevierdetail.Konfliktelement
                     col = Drawing.Color.FromArgb(255, 120, 0)
@@ -454,7 +454,7 @@ Public Class GMapViewer
                     Me.Overlay("Konfliktelement").FillColor = Drawing.Color.FromArgb(130, col.R, col.G, col.B)
                     Me.Overlay("Konfliktelement").LineColor = col
                     Me.Overlay("Konfliktelement").LineWidth = 3
-                    Me.Overlay("Konfliktelement").IconSize = Standard.RessourcenFiles.eFundpunkteSize.small
+                    Me.Overlay("Konfliktelement").IconSize = Standard.RessourcenFiles.eFundpunkteSize.Size_16
                     Me.Overlay("Konfliktelement").DrawPolygonFill = True
 
                 Case clsEnums.eBiberrevierdetail.Maßnahmeelement
@@ -463,7 +463,7 @@ Public Class GMapViewer
                     Me.Overlay("Maßnahmeelement").FillColor = Drawing.Color.FromArgb(130, col.R, col.G, col.B)
                     Me.Overlay("Maßnahmeelement").LineColor = col
                     Me.Overlay("Maßnahmeelement").LineWidth = 3
-                    Me.Overlay("Maßnahmeelement").IconSize = Standard.RessourcenFiles.eFundpunkteSize.small
+                    Me.Overlay("Maßnahmeelement").IconSize = Standard.RessourcenFiles.eFundpunkteSize.Size_16
                     Me.Overlay("Maßnahmeelement").DrawPolygonFill = True
 
                 Case clsEnums.eBiberrevierdetail.Biberausstieg_Wechsel
@@ -472,67 +472,67 @@ Public Class GMapViewer
                     Me.Overlay("Biberausstieg_Wechsel").LineWidth = 2
 
                 Case clsEnums.eBiberrevierdetail.benutzte_Sasse
-                    Image = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons.Biberrevierdetail_benutzte_Sasse)
+                    Image = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons.Biberrevier_benutzte_Sasse)
                     Me.AddGeometrie("benutzte_Sasse", Geometrie, 4326, , )
                     Me.Overlay("benutzte_Sasse").IconImage = Image
-                    Me.Overlay("benutzte_Sasse").IconSize = Standard.RessourcenFiles.eFundpunkteSize.small
+                    Me.Overlay("benutzte_Sasse").IconSize = Standard.RessourcenFiles.eFundpunkteSize.Size_16
                 Case clsEnums.eBiberrevierdetail.einfache_Erdröhre_oder_Erdbau_ohne_Reisigabdeckung_besetzt
-                    Image = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons.Biberrevierdetail_einfache_Erdröhre_oder_Erdbau_ohne_Reisigabdeckung_besetzt)
+                    Image = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons.Biberrevier_einfache_Erdröhre_oder_Erdbau_ohne_Reisigabdeckung_besetzt)
                     Me.AddGeometrie("einfache_Erdröhre_oder_Erdbau_ohne_Reisigabdeckung_besetzt", Geometrie, 4326, , )
                     Me.Overlay("einfache_Erdröhre_oder_Erdbau_ohne_Reisigabdeckung_besetzt").IconImage = Image
-                    Me.Overlay("einfache_Erdröhre_oder_Erdbau_ohne_Reisigabdeckung_besetzt").IconSize = Standard.RessourcenFiles.eFundpunkteSize.small
+                    Me.Overlay("einfache_Erdröhre_oder_Erdbau_ohne_Reisigabdeckung_besetzt").IconSize = Standard.RessourcenFiles.eFundpunkteSize.Size_16
                 Case clsEnums.eBiberrevierdetail.einfache_Erdröhre_oder_Erdbau_ohne_Reisigabdeckung_unbesetzt
-                    Image = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons.Biberrevierdetail_einfache_Erdröhre_oder_Erdbau_ohne_Reisigabdeckung_unbesetzt)
+                    Image = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons.Biberrevier_einfache_Erdröhre_oder_Erdbau_ohne_Reisigabdeckung_unbesetzt)
                     Me.AddGeometrie("einfache_Erdröhre_oder_Erdbau_ohne_Reisigabdeckung_unbesetzt", Geometrie, 4326, , )
                     Me.Overlay("einfache_Erdröhre_oder_Erdbau_ohne_Reisigabdeckung_unbesetzt").IconImage = Image
-                    Me.Overlay("einfache_Erdröhre_oder_Erdbau_ohne_Reisigabdeckung_unbesetzt").IconSize = Standard.RessourcenFiles.eFundpunkteSize.small
+                    Me.Overlay("einfache_Erdröhre_oder_Erdbau_ohne_Reisigabdeckung_unbesetzt").IconSize = Standard.RessourcenFiles.eFundpunkteSize.Size_16
                 Case clsEnums.eBiberrevierdetail.Fraßplatz_am_Ufer
-                    Image = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons.Biberrevierdetail_Fraßplatz_am_Ufer)
+                    Image = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons.Biberrevier_Fraßplatz_am_Ufer)
                     Me.AddGeometrie("Fraßplatz_am_Ufer", Geometrie, 4326, , )
                     Me.Overlay("Fraßplatz_am_Ufer").IconImage = Image
-                    Me.Overlay("Fraßplatz_am_Ufer").IconSize = Standard.RessourcenFiles.eFundpunkteSize.small
+                    Me.Overlay("Fraßplatz_am_Ufer").IconSize = Standard.RessourcenFiles.eFundpunkteSize.Size_16
                 Case clsEnums.eBiberrevierdetail.frei_im_Wasser_stehende_Burg_besetzt
-                    Image = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons.Biberrevierdetail_frei_im_Wasser_stehende_Burg_besetzt)
+                    Image = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons.Biberrevier_frei_im_Wasser_stehende_Burg_besetzt)
                     Me.AddGeometrie("frei_im_Wasser_stehende_Burg_besetzt", Geometrie, 4326, , )
                     Me.Overlay("frei_im_Wasser_stehende_Burg_besetzt").IconImage = Image
-                    Me.Overlay("frei_im_Wasser_stehende_Burg_besetzt").IconSize = Standard.RessourcenFiles.eFundpunkteSize.small
+                    Me.Overlay("frei_im_Wasser_stehende_Burg_besetzt").IconSize = Standard.RessourcenFiles.eFundpunkteSize.Size_16
                 Case clsEnums.eBiberrevierdetail.frei_im_Wasser_stehende_Burg_unbesetzt
-                    Image = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons.Biberrevierdetail_frei_im_Wasser_stehende_Burg_unbesetzt)
+                    Image = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons.Biberrevier_frei_im_Wasser_stehende_Burg_unbesetzt)
                     Me.AddGeometrie("frei_im_Wasser_stehende_Burg_unbesetzt", Geometrie, 4326, , )
                     Me.Overlay("frei_im_Wasser_stehende_Burg_unbesetzt").IconImage = Image
-                    Me.Overlay("frei_im_Wasser_stehende_Burg_unbesetzt").IconSize = Standard.RessourcenFiles.eFundpunkteSize.small
+                    Me.Overlay("frei_im_Wasser_stehende_Burg_unbesetzt").IconSize = Standard.RessourcenFiles.eFundpunkteSize.Size_16
                 Case clsEnums.eBiberrevierdetail.Markierungsstelle
-                    Image = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons.Biberrevierdetail_Markierungsstelle)
+                    Image = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons.Biberrevier_Markierungsstelle)
                     Me.AddGeometrie("Markierungsstelle", Geometrie, 4326, , )
                     Me.Overlay("Markierungsstelle").IconImage = Image
-                    Me.Overlay("Markierungsstelle").IconSize = Standard.RessourcenFiles.eFundpunkteSize.small
+                    Me.Overlay("Markierungsstelle").IconSize = Standard.RessourcenFiles.eFundpunkteSize.Size_16
 
                 Case clsEnums.eBiberrevierdetail.mit_Reisig_abgedeckter_Erdbau_besetzt
-                    Image = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons.Biberrevierdetail_mit_Reisig_abgedeckter_Erdbau_besetzt)
+                    Image = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons.Biberrevier_mit_Reisig_abgedeckter_Erdbau_besetzt)
                     Me.AddGeometrie("mit_Reisig_abgedeckter_Erdbau_besetzt", Geometrie, 4326, , )
                     Me.Overlay("mit_Reisig_abgedeckter_Erdbau_besetzt").IconImage = Image
-                    Me.Overlay("mit_Reisig_abgedeckter_Erdbau_besetzt").IconSize = Standard.RessourcenFiles.eFundpunkteSize.small
+                    Me.Overlay("mit_Reisig_abgedeckter_Erdbau_besetzt").IconSize = Standard.RessourcenFiles.eFundpunkteSize.Size_16
                 Case clsEnums.eBiberrevierdetail.mit_Reisig_abgedeckter_Erdbau_unbesetzt
-                    Image = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons.Biberrevierdetail_mit_Reisig_abgedeckter_Erdbau_unbesetzt)
+                    Image = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons.Biberrevier_mit_Reisig_abgedeckter_Erdbau_unbesetzt)
                     Me.AddGeometrie("mit_Reisig_abgedeckter_Erdbau_unbesetzt", Geometrie, 4326, , )
                     Me.Overlay("mit_Reisig_abgedeckter_Erdbau_unbesetzt").IconImage = Image
-                    Me.Overlay("mit_Reisig_abgedeckter_Erdbau_unbesetzt").IconSize = Standard.RessourcenFiles.eFundpunkteSize.small
+                    Me.Overlay("mit_Reisig_abgedeckter_Erdbau_unbesetzt").IconSize = Standard.RessourcenFiles.eFundpunkteSize.Size_16
 
                 Case clsEnums.eBiberrevierdetail.Schnittplatz_gefällter_Gehölze
-                    Image = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons.Biberrevierdetail_Schnittplatz_gefällter_Gehölze)
+                    Image = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons.Biberrevier_Schnittplatz_gefällter_Gehölze)
                     Me.AddGeometrie("Schnittplatz_gefällter_Gehölze", Geometrie, 4326, , )
                     Me.Overlay("Schnittplatz_gefällter_Gehölze").IconImage = Image
-                    Me.Overlay("Schnittplatz_gefällter_Gehölze").IconSize = Standard.RessourcenFiles.eFundpunkteSize.small
+                    Me.Overlay("Schnittplatz_gefällter_Gehölze").IconSize = Standard.RessourcenFiles.eFundpunkteSize.Size_16
                 Case clsEnums.eBiberrevierdetail.Bau_besetzt
-                    Image = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons.Biberrevierdetail_Bau_besetzt)
+                    Image = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons.Biberrevier_Bau_besetzt)
                     Me.AddGeometrie("Bau_besetzt", Geometrie, 4326, , )
                     Me.Overlay("Bau_besetzt").IconImage = Image
-                    Me.Overlay("Bau_besetzt").IconSize = Standard.RessourcenFiles.eFundpunkteSize.small
+                    Me.Overlay("Bau_besetzt").IconSize = Standard.RessourcenFiles.eFundpunkteSize.Size_16
                 Case clsEnums.eBiberrevierdetail.Bau_unbesetzt
-                    Image = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons.Biberrevierdetail_Bau_unbesetzt)
+                    Image = _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons.Biberrevier_Bau_unbesetzt)
                     Me.AddGeometrie("Bau_unbesetzt", Geometrie, 4326, , )
                     Me.Overlay("Bau_unbesetzt").IconImage = Image
-                    Me.Overlay("Bau_unbesetzt").IconSize = Standard.RessourcenFiles.eFundpunkteSize.small
+                    Me.Overlay("Bau_unbesetzt").IconSize = Standard.RessourcenFiles.eFundpunkteSize.Size_16
 
             End Select
         Next
@@ -690,7 +690,7 @@ Public Class GMapViewer
     Public Sub ClearFundpunkt()
         Me.GMapViewerInt.ClearFundpunkt()
     End Sub
-    Public Sub MoveLayer(Key As String, Direction As clsFunctions.eMoveLayer)
+    Public Sub MoveLayer(Key As String, Direction As NORNERIO.Standard.GIS.clsFunctions.eMoveLayer)
         Me.GMapViewerInt.MoveLayer(Key, Direction)
     End Sub
     Public Sub MoveLayer(Key As String, NewIndex As Integer)

@@ -47,7 +47,7 @@ Public Class clsAccountLicense
 
             '-----------------------------
             ' Ordner lesen und checken...
-            Ordner = New DirectoryInfo(System.Environment.GetFolderPath(Environment.SpecialFolder.CommonDocuments)).Parent.FullName
+            Ordner = New DirectoryInfo(If(Environment.GetFolderPath(Environment.SpecialFolder.CommonDocuments) <> "", Environment.GetFolderPath(Environment.SpecialFolder.CommonDocuments), Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "Documents"))).Parent.FullName ' Mono has no public documents folder: the profile's stands in
             If Ordner.EndsWith("\") = False Then Ordner = Ordner & "\"
             Ordner = Ordner & "melrevik GmbH"
             If Directory.Exists(Ordner) = False Then

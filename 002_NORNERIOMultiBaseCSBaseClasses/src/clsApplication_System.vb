@@ -91,6 +91,8 @@ Public Class clsApplication_System
     Public Property MapMode As Integer = 0
     Public Property MenuColor As Integer = 0
     Public Property MainWindow As IWin32Window = Nothing
+    ''' <summary>The application-wide Krypton palette manager the forms take over.</summary>
+    Public Property KryptonManager As New ComponentFactory.Krypton.Toolkit.KryptonManager
     Public Property SystemErrors As String = ""
     Public ReadOnly Property GUID_User_Files As String
         Get

@@ -1299,7 +1299,7 @@ Public Class clsArt
         If _App.Database.OLEDBConnection.State = ConnectionState.Closed Then _App.Database.OLEDBConnection.Open()
 
         'Suchen der Art
-        Dim l_eq As Boolean = (_App.Database.DBMS = Enums.eDBMS.eOracle)
+        Dim l_eq As Boolean = (_App.Database.DBMS = Enums.eDBMS.eOracle OrElse _App.Database.DBMS = Enums.eDBMS.ePostGreSQL)
 
         ' On DB2 and Oracle both sides are upper-cased, which makes the comparison
         ' case-insensitive. Elsewhere plain = is used and case handling follows the database
@@ -1381,7 +1381,7 @@ Public Class clsArt
         If l_eq Then
             ' Both sides lose parentheses, spaces and commas, so input that includes the author
             ' can match the name plus Autor. Example: "Parus major" and "Linnaeus, 1758" give
-            ' "ParusmajorLinnaeus1758". DB2 and Oracle concatenate with ||, while the other branch
+            ' "ParusmajorLinnaeus1758". Oracle and PostgreSQL concatenate with ||, while the other branch
             ' uses +.
             l_Where.Add("UPPER(REPLACE(REPLACE(REPLACE(REPLACE(REPLACE(REPLACE((tblArten.Art_wissenschaftlich || tblArten.Autor),'(',''),')',''),' ',''),',',''),'Linné','Linnaeus'),'é','e'))=UPPER('" & SQLArtbezeichnungTransformed & "')")
             l_Where.Add("UPPER(REPLACE(REPLACE(REPLACE(REPLACE(REPLACE(REPLACE((tblArten.Art_Subgenus || tblArten.Autor),'(',''),')',''),' ',''),',',''),'Linné','Linnaeus'),'é','e'))=UPPER('" & SQLArtbezeichnungTransformed & "')")

@@ -37,7 +37,7 @@ Public Class clsArten
         If Data Is Nothing Then Return Nothing
         _DataTable = Data.Tables(0)
         For Each rRow As Object In _DataTable.Rows
-            rRow("TaxaStatus") = clsEnums.GetEnumDescription(NZ(rRow("ID_TaxaStatus"), 0))
+            rRow("TaxaStatus") = clsEnums.GetEnumDescription(CType(NZ(rRow("ID_TaxaStatus"), 0), clsEnums.eTaxaStatus))
             If (NZ(rRow("Art_Subgenus"), "")).ToString.Trim = "" Then rRow("Art_Subgenus") = (NZ(rRow("Art_Wissenschaftlich"), "")).ToString.Trim
             Select Case NZ(rRow("ID_TaxaStatus"), 0)
                 Case 2

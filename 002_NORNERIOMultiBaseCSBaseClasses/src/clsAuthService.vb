@@ -100,7 +100,7 @@ Public Class clsAuthService
         Body.Append("scope=openid")
 
         Try
-            HWR = Application.NetObjects.RESTFunctions.GetResponse("https://auth.sso-provider.example/realms/multibasecs/protocol/openid-connect/token",
+            HWR = Application.NetObjects.RESTFunctions.GetResponse(My.MySettings.Default.AuthServerURL & "token",
                                                                    "POST",
                                                                    Body.ToString(),
                                                                    60000,
@@ -172,7 +172,7 @@ Public Class clsAuthService
         Headers.Clear()
         Headers.Add("Authorization", "Bearer " & AccessToken)
 
-        HWR = Application.NetObjects.RESTFunctions.GetResponse("https://auth.sso-provider.example/realms/multibasecs/protocol/openid-connect/userinfo",
+        HWR = Application.NetObjects.RESTFunctions.GetResponse(My.MySettings.Default.AuthServerURL & "userinfo",
                                                                "GET",
                                                                "",
                                                                60000,
@@ -261,7 +261,7 @@ Public Class clsAuthService
 
         Try
 
-            HWR = Application.NetObjects.RESTFunctions.GetResponse("https://auth.sso-provider.example/realms/multibasecs/protocol/openid-connect/logout",
+            HWR = Application.NetObjects.RESTFunctions.GetResponse(My.MySettings.Default.AuthServerURL & "logout",
                                                                    "POST",
                                                                    Body.ToString(),
                                                                    60000,
@@ -322,7 +322,7 @@ Public Class clsAuthService
         Body.Append("scope=openid")
 
         Try
-            HWR = Application.NetObjects.RESTFunctions.GetResponse("https://auth.sso-provider.example/realms/multibasecs/protocol/openid-connect/token",
+            HWR = Application.NetObjects.RESTFunctions.GetResponse(My.MySettings.Default.AuthServerURL & "token",
                                                                    "POST",
                                                                    Body.ToString(),
                                                                    60000,
@@ -381,7 +381,7 @@ Public Class clsAuthService
         Headers.Clear()
         Headers.Add("Authorization", "Bearer " & AccessToken)
 
-        HWR = Application.NetObjects.RESTFunctions.GetResponse("https://auth.sso-provider.example/realms/multibasecs/protocol/openid-connect/userinfo",
+        HWR = Application.NetObjects.RESTFunctions.GetResponse(My.MySettings.Default.AuthServerURL & "userinfo",
                                                                "GET",
                                                                "",
                                                                60000,

@@ -228,7 +228,7 @@ Public Class clsCheckBatBaseBeobachtung
 
     ' Korrekturen gelten nicht für MGP-EXcel Recherche Foldermatching
     Select Case oBeobachtung.ID_Qualitaet
-      Case eRecherche_Qualitaet.BeringungsFotoAlsBeringung, eRecherche_Qualitaet.Bruecken_Beobachtung
+      ' set aside: no eRecherche_Qualitaet in this version: Case eRecherche_Qualitaet.BeringungsFotoAlsBeringung, eRecherche_Qualitaet.Bruecken_Beobachtung
         ' Überprüfungen erfolgen nicht
       Case Else
         ' Erstmal das Datum prüfen
@@ -237,7 +237,7 @@ Public Class clsCheckBatBaseBeobachtung
 
           bFehler = True
         ElseIf oBeobachtung.Datum.Value.Year < 1753 OrElse oBeobachtung.Datum > Now Then
-          Call AddKorrekturData(eKorrekturTyp.BatBase_Datum_Wrong, sGUID_Daten, "Jahresangabe: " & oBeobachtung.Datum.Value.Year)
+          Call AddKorrekturData(eKorrekturTyp.BatBase_Datum_Not_Valid, sGUID_Daten, "Jahresangabe: " & oBeobachtung.Datum.Value.Year)
 
           bFehler = True
         End If
@@ -285,7 +285,7 @@ Public Class clsCheckBatBaseBeobachtung
         Next
 
         Select Case oBeobachtung.ID_FundTyp
-          Case eFundTyp.Wiederfund, eFundTyp.Mangelerfassung
+          Case eFundTyp.Wiederfund ' set aside: no eFundTyp.Mangelerfassung in this version
             ' Prüfung ob bereits eine Beringung/Wiederfund/Mangelerfassung erfolgt ist.
             If bExistsBeringung = False Then Call AddKorrekturData(eKorrekturTyp.BatBase_Wiederfund_Without_Beringung, sGUID_Daten)
 
@@ -310,11 +310,11 @@ Public Class clsCheckBatBaseBeobachtung
               ' 08:00 is flagged. A re-find entered as 12.05. with no time is not flagged.
               If oBeobachtung.Datum.Value.Date.Ticks <> oBeobachtung.Datum.Value.Ticks AndAlso oNullableDatum.Value.Date.Ticks <> oNullableDatum.Value.Ticks Then
                 If oBeobachtung.Datum < oNullableDatum Then
-                  Call AddKorrekturData(eKorrekturTyp.BatBase_Datum_WiederfundBeringung, sGUID_Daten, "Datum Beringung: " & oNullableDatum.Value.ToString("dd.MM.yyyy") & ", Datum Wiederfund: " & oBeobachtung.Datum.Value.ToString("dd.MM.yyyy"))
+                  Call AddKorrekturData(eKorrekturTyp.BatBase_Wiederfund_Before_Beringung, sGUID_Daten, "Datum Beringung: " & oNullableDatum.Value.ToString("dd.MM.yyyy") & ", Datum Wiederfund: " & oBeobachtung.Datum.Value.ToString("dd.MM.yyyy"))
                 End If
               Else
                 If oBeobachtung.Datum.Value.Date < oNullableDatum.Value.Date Then
-                  Call AddKorrekturData(eKorrekturTyp.BatBase_Datum_WiederfundBeringung, sGUID_Daten, "Datum Beringung: " & oNullableDatum.Value.ToString("dd.MM.yyyy") & ", Datum Wiederfund: " & oBeobachtung.Datum.Value.ToString("dd.MM.yyyy"))
+                  Call AddKorrekturData(eKorrekturTyp.BatBase_Wiederfund_Before_Beringung, sGUID_Daten, "Datum Beringung: " & oNullableDatum.Value.ToString("dd.MM.yyyy") & ", Datum Wiederfund: " & oBeobachtung.Datum.Value.ToString("dd.MM.yyyy"))
                 End If
               End If
             End If
@@ -326,17 +326,17 @@ Public Class clsCheckBatBaseBeobachtung
               ' Wiederfunde/Mangelerfassungen suchen
               For Each r As DataRow In oDataTable.Rows
                 Select Case NZ(r.Item("ID_Fundtyp"), 0)
-                  Case eFundTyp.Mangelerfassung, eFundTyp.Wiederfund
+                  Case eFundTyp.Wiederfund ' set aside: no eFundTyp.Mangelerfassung in this version
                     If IsDate(NZ(r.Item("Datum"), "")) Then
                       dDatum = NZ(r.Item("Datum"), "")
 
                       If oBeobachtung.Datum.Value.Date.Ticks <> oBeobachtung.Datum.Value.Ticks AndAlso dDatum.Date.Ticks <> dDatum.Ticks Then
                         If dDatum < oBeobachtung.Datum Then
-                          Call AddKorrekturData(eKorrekturTyp.BatBase_Datum_WiederfundBeringung, sGUID_Daten, "Datum Beringung: " & oBeobachtung.Datum.Value.ToString("dd.MM.yyyy") & ", Datum Wiederfund: " & dDatum.ToString("dd.MM.yyyy"))
+                          Call AddKorrekturData(eKorrekturTyp.BatBase_Wiederfund_Before_Beringung, sGUID_Daten, "Datum Beringung: " & oBeobachtung.Datum.Value.ToString("dd.MM.yyyy") & ", Datum Wiederfund: " & dDatum.ToString("dd.MM.yyyy"))
                         End If
                       Else
                         If dDatum.Date < oBeobachtung.Datum.Value.Date Then
-                          Call AddKorrekturData(eKorrekturTyp.BatBase_Datum_WiederfundBeringung, sGUID_Daten, "Datum Beringung: " & oBeobachtung.Datum.Value.ToString("dd.MM.yyyy") & ", Datum Wiederfund: " & dDatum.ToString("dd.MM.yyyy"))
+                          Call AddKorrekturData(eKorrekturTyp.BatBase_Wiederfund_Before_Beringung, sGUID_Daten, "Datum Beringung: " & oBeobachtung.Datum.Value.ToString("dd.MM.yyyy") & ", Datum Wiederfund: " & dDatum.ToString("dd.MM.yyyy"))
                         End If
                       End If
                     End If
@@ -354,21 +354,21 @@ Public Class clsCheckBatBaseBeobachtung
           ' Korrektur der Gewichte
           If oArtData.Masse_BatBase_Min > 0 And bMasseKorDone = False Then
             If oBeobachtung.Masse <> 0 AndAlso oBeobachtung.Masse < oArtData.Masse_BatBase_Min Then
-              Call AddKorrekturData(eKorrekturTyp.BatBase_Masse_Out_Of_Range, sGUID_Daten, "Gewicht: " & oBeobachtung.Masse & " g, Minimalwert: " & oArtData.Masse_BatBase_Min & " g")
+              Call AddKorrekturData(eKorrekturTyp.BatBase_Masse_Not_Valid, sGUID_Daten, "Gewicht: " & oBeobachtung.Masse & " g, Minimalwert: " & oArtData.Masse_BatBase_Min & " g")
 
               bMasseKorDone = True
             End If
           End If
           If oArtData.Masse_BatBase_Max > 0 And bMasseKorDone = False Then
             If oBeobachtung.Masse <> 0 AndAlso oBeobachtung.Masse > oArtData.Masse_BatBase_Max Then
-              Call AddKorrekturData(eKorrekturTyp.BatBase_Masse_Out_Of_Range, sGUID_Daten, "Gewicht: " & oBeobachtung.Masse & " g, Maximalwert: " & oArtData.Masse_BatBase_Max & " g")
+              Call AddKorrekturData(eKorrekturTyp.BatBase_Masse_Not_Valid, sGUID_Daten, "Gewicht: " & oBeobachtung.Masse & " g, Maximalwert: " & oArtData.Masse_BatBase_Max & " g")
 
               bMasseKorDone = True
             End If
           End If
           ' With no species maximum, any value above 100 is flagged instead.
           If oArtData.Masse_BatBase_Max = 0 And bMasseKorDone = False Then
-            If oBeobachtung.Masse <> 0 AndAlso oBeobachtung.Masse > 100 Then Call AddKorrekturData(eKorrekturTyp.BatBase_Masse_Out_Of_Range, sGUID_Daten, "Gewicht: " & oBeobachtung.Masse & " g") : bMasseKorDone = True
+            If oBeobachtung.Masse <> 0 AndAlso oBeobachtung.Masse > 100 Then Call AddKorrekturData(eKorrekturTyp.BatBase_Masse_Not_Valid, sGUID_Daten, "Gewicht: " & oBeobachtung.Masse & " g") : bMasseKorDone = True
           End If
         End If
 
@@ -380,20 +380,20 @@ Public Class clsCheckBatBaseBeobachtung
           ' Korrektur der Unterarmlänge
           If oArtData.Unterarmlaenge_Min > 0 And bMasseKorDone = False Then
             If oBeobachtung.LenUnterarm <> 0 AndAlso oBeobachtung.LenUnterarm < oArtData.Unterarmlaenge_Min Then
-              Call AddKorrekturData(eKorrekturTyp.BatBase_Unterarmlaenge_Out_Of_Range, sGUID_Daten, "Länge Unterarm: " & oBeobachtung.LenUnterarm & " mm, Minimalwert: " & oArtData.Unterarmlaenge_Min & " mm")
+              Call AddKorrekturData(eKorrekturTyp.BatBase_Unterarm_Not_Valid, sGUID_Daten, "Länge Unterarm: " & oBeobachtung.LenUnterarm & " mm, Minimalwert: " & oArtData.Unterarmlaenge_Min & " mm")
 
               bMasseKorDone = True
             End If
           End If
           If oArtData.Unterarmlaenge_Max > 0 And bMasseKorDone = False Then
             If oBeobachtung.LenUnterarm <> 0 AndAlso oBeobachtung.LenUnterarm > oArtData.Unterarmlaenge_Max Then
-              Call AddKorrekturData(eKorrekturTyp.BatBase_Unterarmlaenge_Out_Of_Range, sGUID_Daten, "Länge Unterarm: " & oBeobachtung.LenUnterarm & " mm, Maximalwert: " & oArtData.Unterarmlaenge_Max & " mm")
+              Call AddKorrekturData(eKorrekturTyp.BatBase_Unterarm_Not_Valid, sGUID_Daten, "Länge Unterarm: " & oBeobachtung.LenUnterarm & " mm, Maximalwert: " & oArtData.Unterarmlaenge_Max & " mm")
 
               bMasseKorDone = True
             End If
           End If
           If oArtData.Unterarmlaenge_Max = 0 And bMasseKorDone = False Then
-            If oBeobachtung.LenUnterarm <> 0 AndAlso oBeobachtung.LenUnterarm > 100 Then Call AddKorrekturData(eKorrekturTyp.BatBase_Unterarmlaenge_Out_Of_Range, sGUID_Daten, "Länge Unterarm: " & oBeobachtung.LenUnterarm & " mm") : bMasseKorDone = True
+            If oBeobachtung.LenUnterarm <> 0 AndAlso oBeobachtung.LenUnterarm > 100 Then Call AddKorrekturData(eKorrekturTyp.BatBase_Unterarm_Not_Valid, sGUID_Daten, "Länge Unterarm: " & oBeobachtung.LenUnterarm & " mm") : bMasseKorDone = True
           End If
         End If
 
@@ -404,20 +404,20 @@ Public Class clsCheckBatBaseBeobachtung
           ' Korrektur der Länge 5. Finger
           If oArtData.Laenge5Finger_Min > 0 And bMasseKorDone = False Then
             If oBeobachtung.Len5Finger <> 0 AndAlso oBeobachtung.Len5Finger < oArtData.Laenge5Finger_Min Then
-              Call AddKorrekturData(eKorrekturTyp.BatBase_Laenge5Finger_Out_Of_Range, sGUID_Daten, "Länge 5. Finger: " & oBeobachtung.Len5Finger & " mm, Minimalwert: " & oArtData.Laenge5Finger_Min & " mm")
+              Call AddKorrekturData(eKorrekturTyp.BatBase_5Finger_Not_Valid, sGUID_Daten, "Länge 5. Finger: " & oBeobachtung.Len5Finger & " mm, Minimalwert: " & oArtData.Laenge5Finger_Min & " mm")
 
               bMasseKorDone = True
             End If
           End If
           If oArtData.Laenge5Finger_Max > 0 And bMasseKorDone = False Then
             If oBeobachtung.Len5Finger <> 0 AndAlso oBeobachtung.Len5Finger > oArtData.Laenge5Finger_Max Then
-              Call AddKorrekturData(eKorrekturTyp.BatBase_Laenge5Finger_Out_Of_Range, sGUID_Daten, "Länge 5. Finger: " & oBeobachtung.Len5Finger & " mm, Maximalwert: " & oArtData.Laenge5Finger_Max & " mm")
+              Call AddKorrekturData(eKorrekturTyp.BatBase_5Finger_Not_Valid, sGUID_Daten, "Länge 5. Finger: " & oBeobachtung.Len5Finger & " mm, Maximalwert: " & oArtData.Laenge5Finger_Max & " mm")
 
               bMasseKorDone = True
             End If
           End If
           If oArtData.Laenge5Finger_Max = 0 And bMasseKorDone = False Then
-            If oBeobachtung.Len5Finger <> 0 AndAlso oBeobachtung.Len5Finger > 100 Then Call AddKorrekturData(eKorrekturTyp.BatBase_Laenge5Finger_Out_Of_Range, sGUID_Daten, "Länge 5. Finger: " & oBeobachtung.Len5Finger & " mm") : bMasseKorDone = True
+            If oBeobachtung.Len5Finger <> 0 AndAlso oBeobachtung.Len5Finger > 100 Then Call AddKorrekturData(eKorrekturTyp.BatBase_5Finger_Not_Valid, sGUID_Daten, "Länge 5. Finger: " & oBeobachtung.Len5Finger & " mm") : bMasseKorDone = True
           End If
         End If
 
@@ -450,16 +450,16 @@ Public Class clsCheckBatBaseBeobachtung
           If NZ(r.Item("ID_Art"), 0) > 0 Then iArt_Last = NZ(r.Item("ID_Art"), 0)
 
           ' Any earlier dead find makes every later non-dead record for this ring get a note.
-          Select Case NZ(r.Item("ID_Nachweistyp"), 0)
-            Case eKat.Tot, eKat.TotUnbekannt, eKat.TotZufallsfund
-              bBeobachtungExistsTotfund = True
-          End Select
+          ' set aside: no eKat (Nachweistyp) in this version: Select Case NZ(r.Item("ID_Nachweistyp"), 0)
+            ' set aside: no eKat (Nachweistyp) in this version: Case eKat.Tot, eKat.TotUnbekannt, eKat.TotZufallsfund
+              ' set aside: no eKat (Nachweistyp) in this version: bBeobachtungExistsTotfund = True
+          ' set aside: no eKat (Nachweistyp) in this version: End Select
         Next
 
         If bExistsVorherigeBeobachtung = True Then
           If bBeobachtungExistsTotfund = True Then
             Select Case oBeobachtung.ID_Nachweistyp
-              Case eKat.Tot, eKat.TotUnbekannt, eKat.TotZufallsfund
+              ' set aside: no eKat (Nachweistyp) in this version: Case eKat.Tot, eKat.TotUnbekannt, eKat.TotZufallsfund
                 ' Totfund nach Totfund
               Case Else
                 Call AddKorrekturData(eKorrekturTyp.BatBase_Wiederfund_After_Totfund, sGUID_Daten)

@@ -32,7 +32,7 @@ Public Class clsCloudService
         End Set
     End Property
     Property TimeOut As Integer = 500000
-    Property ServerURL As String = "https://cloud.example/MBCS_Cloud/v3/MBCS_Cloud.asmx"
+    Property ServerURL As String = My.MySettings.Default.AK_MultiBaseCS_BaseClasses_MBCS_Cloud_Web_MBCS_Cloud
     Property IsCheckWebConnection As Boolean = True
     Property IsForSync As Boolean = True
     Property IsQueryLogin As Boolean = True

@@ -210,6 +210,16 @@ Partial Public Class clsEnums
         PreventionEdition = 2
         Exchange
         Testversion
+        ''' <summary>Editions of other products the shared place search asks for; never the AppEdition of this program.</summary>
+        privivio
+        BaseBasicPlus
+        Environment
+        V_PLUS
+        ''' <summary>Editions of other versions the place edit dialog (003 frmEditOrt) asks for.</summary>
+        eCore
+        eGIS
+        ArtenDB
+        TestsetGenerator
     End Enum
 
     ''' <summary>
@@ -223,6 +233,16 @@ Partial Public Class clsEnums
         WetNet = 500
         BirdData = 600
         TransApp = 100
+        ''' <summary>Editions of other products the shared controls ask for; never the AppType of this program.</summary>
+        ArchaeoFlash = 50
+        ProtectedSites = 700
+        BART = 800
+        BiberWattStelle = 900
+        BatBaseCS_DB = 1000
+        ''' <summary>The developer runtime of the Access version, below every product type.</summary>
+        Entwickler_ACCESS_Runtime = 10
+        ''' <summary>The version without a map, below every product type: a type above it has the map.</summary>
+        OhneKarte = 1
     End Enum
 
     ''' <summary>

@@ -213,6 +213,7 @@ Partial Public Class clsEnums
     End Enum
 
     Enum eEditDataFieldFile
+        None = 0
         Copyright = 1
         Autor = 2
         Freigabe = 3
@@ -223,6 +224,7 @@ Partial Public Class clsEnums
     End Enum
 
     Enum eEditDataFieldUser
+        None = 0
         MaxCountListe = 1
         Benutzergruppe = 2
         Abteilung = 3

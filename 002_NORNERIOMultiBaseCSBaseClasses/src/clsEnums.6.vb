@@ -99,6 +99,36 @@ Partial Public Class clsEnums
     FFHKBS
     FFHKBSLRT
     WorkerItems
+    ''' <summary>Types the master data page (ctlMasterData) names from another program version: no menu selects them
+    ''' and clsMasterData has no table for them, so their branches are not reached.</summary>
+    Observations
+    TaxaDetail
+    Images
+    ParameterValues
+    ParameterTable
+    ParameterTable2
+    MitParameterTable1
+    MitParameterTable2
+    HeaderSortNummer
+    Favoriten
+    Gebiete
+    Fundorte
+    Projekte
+    ZentraleDaten
+    Bearbeiter
+    mdTaxons
+    mdEvents
+    mdExsiccatae
+    mdPredefinedQueries
+    mdPropStatusWerte
+    mdSources
+    mdSpecimens
+    mdTaxaLists
+    Magerrasenausprägung
+    SpeziellerArtenfilter
+    Pflanzenlisten
+    Priorisierung
+    Pflanzengemeinschaft
 
   End Enum
 
@@ -170,6 +200,8 @@ Partial Public Class clsEnums
   ''' with hyphens and brackets, so display text has to be read from the attribute.
   ''' </summary>
   Public Enum eMapType
+    ''' <summary>No map type chosen (the default of a layer properties window).</summary>
+    None_ = 0
 
     <Description("Fundpunktkarte")> Fundpunktkarte = 1
     <Description("Anzahl-Beobachtungen")> Anzahl_Beobachtungen = 2

@@ -157,6 +157,14 @@ Partial Public Class clsFile
         End Set
     End Property
 
+    ''' <summary>The service flag is locked once it is set and the file was uploaded (an upload date after 2000).</summary>
+    Public ReadOnly Property CanEditFlagService As Boolean
+        Get
+            Dim o As Object = RowValue("Date_Service_Upload")
+            Return Not (Flag_Service AndAlso o IsNot Nothing AndAlso CDate(o).Year > 2000)
+        End Get
+    End Property
+
     ''' <summary>Writes the file's row to tblFiles: a new row under a new GUID for a file not yet stored, else an update.</summary>
     Public Function Store() As Boolean
         Try

@@ -8,12 +8,12 @@ Partial Public Class clsFile
     Private _App As clsApplication
 
     Public ReadOnly Property GUID_File As String = ""
-    Public ReadOnly Property FileName As String = ""
-    Public ReadOnly Property FileExtension As String = ""
+    Public Property FileName As String = ""
+    Public Property FileExtension As String = ""
     Public ReadOnly Property FileSize As Integer = 0
-    Public ReadOnly Property Bemerkung As String = ""
-    Public ReadOnly Property Copyright As String = ""
-    Public ReadOnly Property Autor As String = ""
+    Public Property Bemerkung As String = ""
+    Public Property Copyright As String = ""
+    Public Property Autor As String = ""
 
     Public ReadOnly Property Application As clsApplication
         Get

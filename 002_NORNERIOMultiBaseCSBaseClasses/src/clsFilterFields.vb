@@ -84,6 +84,14 @@ Public Enum eFilterType
 
     Aufnahme_Standard = 51
     Aufnahme_Details
+    Aufnahme_Schutzgebiet
+    Aufnahme_Art
+    Aufnahme_ArtDetails
+    ''' <summary>Filter assistants the master data page names for types of another program version (not reached).</summary>
+    ftTaxon
+    ftTaxonMemo
+    ftPhaenogramm
+    ftFreierBuchungstext
 End Enum
 
 Public Property FilterType As eFilterType

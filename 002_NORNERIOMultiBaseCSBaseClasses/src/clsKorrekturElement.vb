@@ -140,6 +140,12 @@ Public Class clsKorrekturElement
         End Get
     End Property
 
+    ''' <summary>
+    ''' Set by Store when this item was read from the database but its row is gone (deleted by
+    ''' someone else meanwhile); Store then returns False and does not recreate it.
+    ''' </summary>
+    Public ReadOnly Property WurdeGeloescht As Boolean
+
     Public ReadOnly Property HasChanges() As Boolean
         Get
             Return _HasChanges
@@ -241,6 +247,8 @@ Public Class clsKorrekturElement
         ' One timestamp is used for every date column written in this call.
         Dim UpdateValue As String = NORNERIO.Standard.Components.clsGlobalFunctions.FormatDate(Now, Application.Database.OLEDBConnection, False)
         If (Application.NetObjects.Access.DCount(Application.Database.OLEDBConnection, "*", "tblKorrekturElemente", "GUID_KorrekturElement=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(_GUID_KorrekturElement, Application.Database.OLEDBConnection, ",", True), Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True) = 0) Then
+            _WurdeGeloescht = (_Date_Create <> Nothing)
+            If _WurdeGeloescht Then Return False
             SQL.Append("INSERT INTO tblKorrekturElemente (")
 
             SQL.Append("GUID_KorrekturElement,GUID_Ort,GUID_Daten,")

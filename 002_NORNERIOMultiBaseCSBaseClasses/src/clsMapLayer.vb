@@ -7,6 +7,8 @@ Public Class clsMapLayer
 
     Public Property Image As Drawing.Image = Nothing
     Public Property IsVisible As Boolean = True
+    ''' <summary>True for a WMS overlay layer (the web map's data layers).</summary>
+    Public Property IsWMS As Boolean
 
     Public Property Caption As String
         Get

@@ -285,6 +285,9 @@ Partial Public Class clsMemoryData
                 Case eMemoryDataType.Herausgabe
                     If Not IsNumber(KeyValue) Then Return ""
                     GetValue = CStr(NZ(Application.NetObjects.Access.DLookup(Application.Database.OLEDBConnection, "Herausgabegenauigkeit", "tblHerausgabegenauigkeit", "ID_Herausgabegenauigkeit=" & KeyValue, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True), ""))
+                Case eMemoryDataType.Owner
+                    If Not IsNumber(KeyValue) Then Return ""
+                    GetValue = If([Enum].GetName(GetType(clsEnums.eOwner), CInt(KeyValue)), "")
                 ' Types without a branch return an empty string and are not cached.
                 Case Else
                     Return ""

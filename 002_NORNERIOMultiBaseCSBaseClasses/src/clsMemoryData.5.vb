@@ -73,6 +73,8 @@ Partial Public Class clsMemoryData
         NachweisGenauigkeit = 65
         Collections_BeiTrap_Regionen_List = 66
         Territorienbezeichnung = 67
+        ''' <summary>Name of the owner (eOwner) of an official record, by ID_Owner.</summary>
+        Owner = 68
     End Enum
 #End Region
 

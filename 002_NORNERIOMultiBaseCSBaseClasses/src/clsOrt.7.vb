@@ -516,6 +516,7 @@ Partial Public Class clsOrt
 		_Region = ""
 		_Gewaesser = ""
 		_GUID_Betreuer = ""
+		_GUID_Bearbeiter = ""
 		_GUID_Paechter = ""
 		_GUID_Eigentuemer = ""
 		_GUID_User = ""

@@ -434,12 +434,13 @@ Partial Public Class clsOrt
     ''' <param name="UseAsCopy">Wenn diese Checkbox aktiv ist, so wird der Ort gelesen, allerdings nicht auf Basis der Ort-GUID sondern GUID_Ort_Orignal</param>
     Public Sub New(ByVal Application As clsApplication, ByVal sGUID_Ort As String, Optional ByVal UseAsCopy As Boolean = False)
         Me.Application = Application
-        ' A string that is not a GUID reads nothing and leaves the object with its default
-        ' field values.
+        ' A string that is not a GUID reads nothing and gives a new, empty place.
         If Standard.Components.clsGlobalFunctions.IsGUID(sGUID_Ort) Then
             _GUID_Ort = Standard.Components.clsGlobalFunctions.FormatGUID_Std(sGUID_Ort)
             _ID_Ort = 0
             ReadFromDatabase(UseAsCopy)
+        Else
+            ClearData()
         End If
     End Sub
 

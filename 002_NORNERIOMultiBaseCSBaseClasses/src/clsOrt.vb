@@ -23,7 +23,7 @@ Partial Public Class clsOrt
     Private _Details As clsOrtsDetails
 
 #Region "Bindings"
-    Private _GUID_Ort As String
+    Private _GUID_Ort As String = ""
     Private _Ortsbezeichnung As String
     Private _ID_Ort As Integer
     Private _ID_Owner As Integer
@@ -52,7 +52,7 @@ Partial Public Class clsOrt
     Private _Gewaesser As String
     Private _GUID_Betreuer As String
     Private _GUID_Paechter As String
-    Private _GUID_Bearbeiter As String
+    Private _GUID_Bearbeiter As String = ""
     Private _GUID_Eigentuemer As String
     Private _GUID_User As String
     Private _GUID_Creator As String

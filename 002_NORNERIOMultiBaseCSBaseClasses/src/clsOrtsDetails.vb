@@ -324,7 +324,7 @@ Public Class clsOrtsDetails
         ReloadData()
     End Sub
 
-    Public Function Add(ByVal ID_Zusatzinfo As Integer, ByVal Wert As String, ByVal ID_Referenz As Integer) As Boolean
+    Public Function Add(ByVal ID_Zusatzinfo As Integer, Optional ByVal Wert As String = "", Optional ByVal ID_Referenz As Integer = 0) As Boolean
         Dim Demand As clsOrtsDetail = ItemFromIDZusatzinfo(ID_Zusatzinfo)
 
         ' An empty value with no reference means removal. True is returned only if an existing

@@ -29,7 +29,7 @@ Public Class clsREST_Coleoweb
     ''' </summary>
     Public Function CheckLoginData(Benutzername As String, PasswordMD5 As String) As Boolean
         ' The hash is lowercased before sending, so callers may pass it in either case.
-        Dim strURL As String = $"https://www.coleoweb.de/ajax/req/stillalive/?login={EncodeQueryValue(Benutzername)}&password={EncodeQueryValue(PasswordMD5.ToLower)}"
+        Dim strURL As String = My.Settings.ColeowebURL & $"ajax/req/stillalive/?login={EncodeQueryValue(Benutzername)}&password={EncodeQueryValue(PasswordMD5.ToLower)}"
 
         Dim result = Application.NetObjects.RESTFunctions.GetResponse_JSON(strURL, "", "GET", "", 60000, "application/json", Nothing, False)
 
@@ -81,7 +81,7 @@ Public Class clsREST_Coleoweb
                 Continue For
             End If
 
-            str.Append("https://www.coleoweb.de/ajax/req/recordy/")
+            str.Append(My.Settings.ColeowebURL & "ajax/req/recordy/")
             str.Append("?login=" & EncodeQueryValue(Benutzername))
             str.Append("&password=" & EncodeQueryValue(PasswordMD5.ToLower))
             ' The GUID goes in standard form and lowercase.

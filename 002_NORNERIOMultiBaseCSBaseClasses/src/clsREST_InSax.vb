@@ -9,7 +9,7 @@ Imports NORNERIO.Standard.Components.clsGlobalFunctions
 ''' </summary>
 Public Class clsREST_InSax
 
-  Private Const cBasisURL As String = "https://api.insekten-sachsen.de/v2/"
+  Private ReadOnly cBasisURL As String = My.Settings.InSaxURL
 
   Public Property Application As clsApplication
   Public Property Progress As NORNERIO.Standard.Components.Forms.frmProgress = Nothing
@@ -31,7 +31,7 @@ Public Class clsREST_InSax
 
     Dim oResult As New Dictionary(Of String, String)
 
-    Dim Result As DataTable = Application.NetObjects.RESTFunctions.GetResponse_JSON("https://api.insekten-sachsen.de/v2/api/multibase/clientlist", "",
+    Dim Result As DataTable = Application.NetObjects.RESTFunctions.GetResponse_JSON(cBasisURL & "api/multibase/clientlist", "",
                                                                                     "POST", "{""key"": ""YOUR_API_KEY""}", 60000, "application/json", Nothing, False)
 
 
@@ -69,7 +69,7 @@ Public Class clsREST_InSax
 
     Try
 
-      Dim Result As DataTable = Application.NetObjects.RESTFunctions.GetResponse_JSON("https://api.insekten-sachsen.de/v2/api/multibase/register", "",
+      Dim Result As DataTable = Application.NetObjects.RESTFunctions.GetResponse_JSON(cBasisURL & "api/multibase/register", "",
                                                           "POST", "{""username"": """ & eMail &
                                                              """, ""password"": """ & Password &
                                                              """, ""clientid"": """ & clientId.ToUpper.Replace("{", "").Replace("}", "") &
@@ -140,7 +140,7 @@ Public Class clsREST_InSax
 
     FileContent = New ByteArrayContent(IO.File.ReadAllBytes(TempPath & FileName))
 
-    Dim URL As String = "https://api.insekten-sachsen.de/v2/api/multibase/import"
+    Dim URL As String = cBasisURL & "api/multibase/import"
 
     Dim multipartContent As New MultipartFormDataContent()
     multipartContent.Add(ClientIDContent, "clientId")
@@ -190,7 +190,7 @@ Public Class clsREST_InSax
 
     Dim Result As String = ""
 
-    URL = "https://api.insekten-sachsen.de/v2/api/multibase/PrepareExportData"
+    URL = cBasisURL & "api/multibase/PrepareExportData"
 
     RowCount = 0
 
@@ -269,7 +269,7 @@ Public Class clsREST_InSax
     Dim Data As StringContent
     Dim URL As String = ""
 
-    URL = "https://api.insekten-sachsen.de/v2/api/multibase/ExportData"
+    URL = cBasisURL & "api/multibase/ExportData"
 
     Request = New Newtonsoft.Json.Linq.JObject
     Request.Add("clientId", clientId.Trim.ToUpper.Replace("{", "").Replace("}", ""))

@@ -12,7 +12,7 @@ Public Class clsREST_Naturgucker
     Public Function CheckLoginData(eMail As String, PasswordMD5 As String) As Boolean
         ' The hash is always sent lower-cased, whatever case the caller passes.
         PasswordMD5 = PasswordMD5.ToLower
-        Dim URL = String.Format("https://www.naturgucker.de/mobil/?modul=login&service=900&email1={0}&md5={1}", Uri.EscapeDataString(eMail), Uri.EscapeDataString(PasswordMD5.ToLower))
+        Dim URL = String.Format(My.Settings.NaturguckerURL & "?modul=login&service=900&email1={0}&md5={1}", Uri.EscapeDataString(eMail), Uri.EscapeDataString(PasswordMD5.ToLower))
         Dim DT = Application.NetObjects.RESTFunctions.GetResponse_JSON(URL, "", "GET", "", 60000, "application/json", Nothing, False)
         If DT Is Nothing Then Return False
         If DT.Rows.Count = 0 Then Return False
@@ -66,7 +66,7 @@ Public Class clsREST_Naturgucker
                 Continue For
             End If
 
-            U.Append("https://www.naturgucker.de/mobil/?modul=beobachtungen_eintragen&service=900")
+            U.Append(My.Settings.NaturguckerURL & "?modul=beobachtungen_eintragen&service=900")
 
             U.Append("&email1=" & Uri.EscapeDataString(eMail))
             U.Append("&md5=" & Uri.EscapeDataString(PasswordMD5.ToLower))
@@ -176,7 +176,7 @@ Public Class clsREST_Naturgucker
 
         PasswordMD5 = PasswordMD5.ToLower
 
-        U.Append("https://www.naturgucker.de/mobil/?modul=beobachtungen&service=900")
+        U.Append(My.Settings.NaturguckerURL & "?modul=beobachtungen&service=900")
 
         U.Append("&email1=" & Uri.EscapeDataString(eMail))
         U.Append("&md5=" & Uri.EscapeDataString(PasswordMD5))

@@ -10,7 +10,7 @@ Imports System.Xml
 ''' element names and XPath. Across this class, 0 and "" mean "not found" or "failed".
 ''' </summary>
 Public Class clsREST_Werbeo
-    Private Const cBasisURL As String = "https://service.infinitenature.org/api/v1/"
+    Private ReadOnly cBasisURL As String = My.Settings.WerbeoURL
 
 #Region "Properties"
     Public Property Application As clsApplication

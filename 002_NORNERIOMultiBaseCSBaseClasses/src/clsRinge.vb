@@ -482,7 +482,7 @@ Public Class clsRinge
                 SQL.Append(" FROM tblRinge")
                 ' Welche Tabellen
                 Select Case _App.Database.DBMS
-                    Case CType(2, eDBMS), eDBMS.eOracle, CType(7, eDBMS)
+                    Case CType(2, eDBMS), eDBMS.eOracle, CType(7, eDBMS), eDBMS.ePostGreSQL
                         SQL.Append(" LEFT OUTER JOIN tblBeobachter ON tblRinge.GUID_Beobachter=tblBeobachter.GUID_Beobachter")
                         SQL.Append(" LEFT OUTER JOIN tblBeobachter tblBeobachterAlt ON tblRinge.GUID_Beobachter_Alt=tblBeobachterAlt.GUID_Beobachter")
                         SQL.Append(" LEFT OUTER JOIN tblRingserien ON tblRinge.GUID_Ringserie=tblRingserien.GUID_Ringserie")

@@ -448,7 +448,7 @@ Public Class clsTransponierteOrte
             numDblX = dblX
             numDblY = dblY
             If EPSG <> 4326 Then
-                If Application.NetObjects.Projection.ProjectPoint(numDblX, numDblY, "4326", EPSG) = False Then Return False
+                If Application.NetObjects.Projection.ProjectPoint(numDblX, numDblY, 4326, EPSG) = False Then Return False
             End If
 
             ' The feature is added before its attributes are written. The writers swallow
@@ -528,7 +528,7 @@ Public Class clsTransponierteOrte
                                             Case "MTBQ"
                                                 iFeature.DataRow.Item(strKey) = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(Application.NetObjects.Fundpunkt.TK25Quadrant, DBNull.Value)
                                             Case "Raster"
-                                                iFeature.DataRow.Item(strKey) = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(Application.NetObjects.Fundpunkt.Item(4), DBNull.Value)
+                                                iFeature.DataRow.Item(strKey) = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(Application.NetObjects.Fundpunkt.TK25RasterText(4), DBNull.Value)
                                         End Select
                                     Else
                                         iFeature.DataRow.Item(strKey) = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(oRow_Ort.Item(oShapeField.FieldName), DBNull.Value)
@@ -539,7 +539,7 @@ Public Class clsTransponierteOrte
                                     iFeature.DataRow.Item(strKey) = EPSG
                                 Case Else
                                     Select Case oShapeField.ShapeFieldType
-                                        Case NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.Integer, NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.Double
+                                        Case NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.IntegerField, NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.DoubleField
                                             ' A value that is not numeric leaves the numeric
                                             ' column at its default.
                                             If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(oRow_Ort.Item(oShapeField.FieldName), "")) = True Then
@@ -570,11 +570,11 @@ Public Class clsTransponierteOrte
                             strData = _Orte.Details.Value_OrtsDetail(GUID_Ort, oShapeField.FieldName)
                             If strData.Trim <> "" Then
                                 Select Case oShapeField.ShapeFieldType
-                                    Case NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.Integer
+                                    Case NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.IntegerField
                                         If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(strData) = True Then
                                             iFeature.DataRow.Item(strKey) = CInt(strData)
                                         End If
-                                    Case NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.Double
+                                    Case NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.DoubleField
                                         If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(strData) = True Then
                                             ' Dots are turned into commas before CDbl_DE, so a
                                             ' value stored as "3.5" reaches it as "3,5".
@@ -654,7 +654,7 @@ Public Class clsTransponierteOrte
                             Continue For
                         Else
                             Select Case oShapeField.ShapeFieldType
-                                Case NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.Integer
+                                Case NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.IntegerField
                                     ' A Boolean source column becomes 1 or 0 in an Integer
                                     ' field. "1", "ja", "true" and "wahr" give 1; anything
                                     ' else, null included, gives 0.
@@ -668,7 +668,7 @@ Public Class clsTransponierteOrte
                                     ElseIf NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(oDataRows(0).Item(oShapeField.FieldName), "")) = True Then
                                         iFeature.DataRow.Item(strKey) = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(oDataRows(0).Item(oShapeField.FieldName), DBNull.Value)
                                     End If
-                                Case NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.Double
+                                Case NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.DoubleField
                                     If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(oDataRows(0).Item(oShapeField.FieldName), "")) = True Then
                                         iFeature.DataRow.Item(strKey) = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(oDataRows(0).Item(oShapeField.FieldName), DBNull.Value)
                                     End If
@@ -704,7 +704,7 @@ Public Class clsTransponierteOrte
 
         Try
             Select Case oShapeField.DataSourceType
-                Case clsShapeField.eDataSourceType.Daten, clsShapeField.eDataSourceType.Beobachtungen
+                Case clsShapeField.eDataSourceType.Daten, clsShapeField.eDataSourceType.Daten
                     For Each oRow As DataRow In oDataRows
                         If NORNERIO.Standard.Components.clsGlobalFunctions.NZ(oRow.Item("Jahr"), 0) = Jahr Then
                             Select Case oShapeField.FieldName.Trim.ToLower
@@ -736,7 +736,7 @@ Public Class clsTransponierteOrte
                                     End If
                                 Case Else
                                     Select Case oShapeField.ShapeFieldType
-                                        Case NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.Double
+                                        Case NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.DoubleField
                                             ' A decimal comma becomes a dot, so "3,5" turns into
                                             ' "3.5" and the only commas in the joined cell are
                                             ' the ", " separators.
@@ -744,7 +744,7 @@ Public Class clsTransponierteOrte
                                             If oSortedList_SingleValues.ContainsKey(strData) = False Then
                                                 oSortedList_SingleValues.Add(strData, strData)
                                             End If
-                                        Case NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.Integer
+                                        Case NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.IntegerField
                                             strData = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(oRow.Item(oShapeField.FieldName), "").ToString
                                             If oSortedList_SingleValues.ContainsKey(strData) = False Then
                                                 oSortedList_SingleValues.Add(strData, strData)
@@ -774,13 +774,13 @@ Public Class clsTransponierteOrte
                     If _FieldNames.ContainsKey(oShapeField.ShapeFieldName & Jahr) = True Then
                         strKey = _FieldNames.Item(oShapeField.ShapeFieldName & Jahr)
                         Select Case oShapeField.ShapeFieldType
-                            Case NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.Double
+                            Case NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.DoubleField
                                 ' A numeric column receives the joined text only when IsNumber
                                 ' accepts it. A year with several distinct values, such as
                                 ' "12, 3", is written only if IsNumber passes that text;
                                 ' otherwise the cell keeps its default.
                                 If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(sbMultipleValues.ToString) = True Then iFeature.DataRow.Item(strKey) = sbMultipleValues.ToString
-                            Case NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.Integer
+                            Case NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.IntegerField
                                 If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(sbMultipleValues.ToString) = True Then iFeature.DataRow.Item(strKey) = sbMultipleValues.ToString
                             Case Else
                                 strFinalData = sbMultipleValues.ToString
@@ -802,11 +802,11 @@ Public Class clsTransponierteOrte
                                     Continue For
                                 Else
                                     Select Case oShapeField.ShapeFieldType
-                                        Case NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.Integer
+                                        Case NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.IntegerField
                                             If oSortedList_SingleValues.ContainsKey(strDetail) = False Then
                                                 oSortedList_SingleValues.Add(strDetail, strDetail)
                                             End If
-                                        Case NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.Double
+                                        Case NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.DoubleField
                                             ' As for Daten fields, a decimal comma becomes a dot
                                             ' so that commas only separate values.
                                             strDetail = strDetail.Replace(",", ".")
@@ -834,9 +834,9 @@ Public Class clsTransponierteOrte
                     If _FieldNames.ContainsKey(oShapeField.ShapeFieldName & Jahr) = True Then
                         strKey = _FieldNames.Item(oShapeField.ShapeFieldName & Jahr)
                         Select Case oShapeField.ShapeFieldType
-                            Case NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.Double
+                            Case NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.DoubleField
                                 If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(sbMultipleValues.ToString) = True Then iFeature.DataRow.Item(strKey) = sbMultipleValues.ToString
-                            Case NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.Integer
+                            Case NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.IntegerField
                                 If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(sbMultipleValues.ToString) = True Then iFeature.DataRow.Item(strKey) = sbMultipleValues.ToString
                             Case Else
                                 strFinalData = sbMultipleValues.ToString
@@ -866,7 +866,7 @@ Public Class clsTransponierteOrte
             ' EPSG.
             Application.NetObjects.CoordSys.FromEPSG(EPSG)
             For intCount As Integer = 0 To ShapeFieldList.Count - 1
-                eAKGISFieldTyp = NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.Unbestimmt
+                eAKGISFieldTyp = NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.Nichts
                 oFieldType = Nothing
 
                 Select Case ShapeFieldList.Item(intCount).DataSourceType
@@ -878,7 +878,7 @@ Public Class clsTransponierteOrte
                                     ' uses no decimals; otherwise ShapeField or Item decides
                                     ' the type.
                                     If Application.NetObjects.CoordSys.HasDecimals = False Then
-                                        eAKGISFieldTyp = NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.Integer
+                                        eAKGISFieldTyp = NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.IntegerField
                                         oFieldType = Type.GetType("System.Int32")
                                     End If
                             End Select
@@ -887,7 +887,7 @@ Public Class clsTransponierteOrte
                                 _FeatureSet_Points.DataTable.Columns.Add(ShapeFieldList.Item(intCount).ShapeField("", eAKGISFieldTyp))
                                 _FieldNames.Add(ShapeFieldList.Item(intCount).ShapeFieldName, ShapeFieldList.Item(intCount).ShapeFieldName)
                             Else
-                                _FeatureSet_Points.DataTable.Columns.Add(ShapeFieldList.Item(intCount).Item("", oFieldType))
+                                _FeatureSet_Points.DataTable.Columns.Add(ShapeFieldList.Item(intCount).DataTableColumn("", oFieldType))
                                 _FieldNames.Add(ShapeFieldList.Item(intCount).ShapeFieldName, ShapeFieldList.Item(intCount).DataColumnFieldName)
                             End If
                         End If
@@ -900,10 +900,10 @@ Public Class clsTransponierteOrte
                     Case clsShapeField.eDataSourceType.Arten
                         If ShapeFieldList.Item(intCount).IsStandardField = True Or ShapeFieldList.Item(intCount).IsVisible = True Then
                             If UseShapeFieldNames = True Then
-                                _FeatureSet_Points.DataTable.Columns.Add(ShapeFieldList.Item(intCount).ShapeField("", NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.Unbestimmt))
+                                _FeatureSet_Points.DataTable.Columns.Add(ShapeFieldList.Item(intCount).ShapeField("", NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.Nichts))
                                 _FieldNames.Add(ShapeFieldList.Item(intCount).ShapeFieldName, ShapeFieldList.Item(intCount).ShapeFieldName)
                             Else
-                                _FeatureSet_Points.DataTable.Columns.Add(ShapeFieldList.Item(intCount).Item("", Nothing))
+                                _FeatureSet_Points.DataTable.Columns.Add(ShapeFieldList.Item(intCount).DataTableColumn("", Nothing))
                                 _FieldNames.Add(ShapeFieldList.Item(intCount).ShapeFieldName, ShapeFieldList.Item(intCount).DataColumnFieldName)
                             End If
                         End If
@@ -917,13 +917,13 @@ Public Class clsTransponierteOrte
             For intYear As Integer = _JahrVon_Daten To _JahrBis_Daten
                 For intField = 0 To ShapeFieldList.Count - 1
                     Select Case ShapeFieldList.Item(intField).DataSourceType
-                        Case clsShapeField.eDataSourceType.Daten, clsShapeField.eDataSourceType.Beobachtungen, clsShapeField.eDataSourceType.Zusatzfelder
+                        Case clsShapeField.eDataSourceType.Daten, clsShapeField.eDataSourceType.Zusatzfelder
                             If ShapeFieldList.Item(intField).IsStandardField = True Or ShapeFieldList.Item(intField).IsVisible = True Then
                                 If UseShapeFieldNames = True Then
-                                    _FeatureSet_Points.DataTable.Columns.Add(ShapeFieldList.Item(intField).ShapeField(intYear.ToString, NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.Unbestimmt))
+                                    _FeatureSet_Points.DataTable.Columns.Add(ShapeFieldList.Item(intField).ShapeField(intYear.ToString, NORNERIO.Standard.GIS.clsFunctions.eShapeFieldType.Nichts))
                                     _FieldNames.Add(ShapeFieldList.Item(intField).ShapeFieldName & intYear.ToString, ShapeFieldList.Item(intField).ShapeFieldName & intYear.ToString)
                                 Else
-                                    _FeatureSet_Points.DataTable.Columns.Add(ShapeFieldList.Item(intField).Item("_" & intYear.ToString, Nothing))
+                                    _FeatureSet_Points.DataTable.Columns.Add(ShapeFieldList.Item(intField).DataTableColumn("_" & intYear.ToString, Nothing))
                                     _FieldNames.Add(ShapeFieldList.Item(intField).ShapeFieldName & intYear.ToString, ShapeFieldList.Item(intField).DataColumnFieldName & "_" & intYear.ToString)
                                 End If
                             End If

@@ -485,6 +485,12 @@ Public Class clsUser
         Admin.UseLogin = False
         Return Admin.Store()
     End Function
+
+    ''' <summary>Deletes this user's row (the master data page's user list).</summary>
+    Public Function Delete() As Boolean
+        If Connection Is Nothing OrElse clsGlobalFunctions.GUID_Empty(GUID_User) Then Return False
+        Return _App.NetObjects.Access.Execute(Connection, "DELETE FROM tblUser WHERE GUID_User=" & clsGlobalFunctions.FormatGUID(GUID_User, Connection, ",", True), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction) > 0
+    End Function
 #End Region
 
 #Region "Rights"

@@ -58,7 +58,7 @@ Partial Class ctlEingabe
         Me.Beobachtung.Application = Nothing
         Me.Beobachtung.BookmarkHasBookmark = False
         Me.Beobachtung.Cursor = System.Windows.Forms.Cursors.Default
-        Me.Beobachtung.DetailModus = NORNERIO.MultiBaseCS.UserControls.Beobachtung.eDetailModus.Details
+        Me.Beobachtung.DetailModus = NORNERIO.MultiBaseCS.UserControls.Beobachtung.eDetailModus.InfoArt
         Me.Beobachtung.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Beobachtung.GUID_Daten = ""
         Me.Beobachtung.ID_Daten = 0

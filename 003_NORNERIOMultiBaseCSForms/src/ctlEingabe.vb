@@ -44,7 +44,7 @@ Public Class ctlEingabe
 
     Private WithEvents _EditOrt As frmEditOrt = Nothing
 
-    Private WithEvents _Daten_Details As Daten_Details = Nothing
+    Private WithEvents _Daten_Details As UserControls.DevEx.Daten_Details = Nothing
 #Region "Public Properties with acces to Daten_Details"
     Public Property IsShowAdditionalFields As Boolean
         Get
@@ -449,7 +449,7 @@ Public Class ctlEingabe
     Public Sub Set_GUID_Ort(GUID_Ort As String)
         Beobachtung.Set_GUID_Ort(GUID_Ort, Beobachtung.Flag_Basisort, False)
     End Sub
-    Public Sub Set_Fundpunkt(xWGS84 As Double, yWGS84 As Double, Optional Toleranz As eToleranz = eToleranz.Tol500m, Optional RasterLength As Integer = 5)
+    Public Sub Set_Fundpunkt(xWGS84 As Double, yWGS84 As Double, Optional Toleranz As eToleranz = eToleranz.genau_100_bis_500_m, Optional RasterLength As Integer = 5)
         Beobachtung.Set_Fundpunkt(xWGS84, yWGS84, Toleranz, RasterLength)
     End Sub
     Public Sub Navigate(Direction As eNavigation, IsExcludeAddIn As Boolean)
@@ -457,7 +457,7 @@ Public Class ctlEingabe
     End Sub
 
     Public Sub RefreshDetailInfos()
-        Beobachtung.RefreshDetailInfos(NORNERIO.MultiBaseCS.UserControls.Beobachtung.eDetailModus.None)
+        Beobachtung.RefreshDetailInfos(NORNERIO.MultiBaseCS.UserControls.Beobachtung.eDetailModus.Alle)
     End Sub
     Public Sub RefreshBackColors()
         Beobachtung.RefreshBackColors()
@@ -476,7 +476,7 @@ Public Class ctlEingabe
                 RaiseEvent ShowWaitBar("Zusatzfelder werden geladen...")
                 IsNewShow = True
 
-                _Daten_Details = New Daten_Details
+                _Daten_Details = New UserControls.DevEx.Daten_Details
                 _Daten_Details.Application = Application
                 SplitterMain.Panel2.Controls.Add(_Daten_Details)
                 _Daten_Details.Dock = DockStyle.Fill
@@ -670,7 +670,7 @@ Public Class ctlEingabe
                 ' after the dialog returned OK.
                 Beobachtung.Set_GUID_Ort(Ort.GUID_Ort, Beobachtung.Flag_Basisort, False)
                 Beobachtung.ReloadData(False)
-                _App.AddRefreshItem(clsApplication.eRefreshItems.Local)
+                _App.AddRefreshItem(clsApplication.eRefreshItems.OrteUndGebiete)
             End If
         End With
         Me.UseWaitCursor = False
@@ -691,7 +691,7 @@ Public Class ctlEingabe
 
     ''' <summary>
     ''' Exits silently, with no message, when there is no current record, when locking is not
-    ''' allowed by the application, or when the user lacks the LockAddRemove right.
+    ''' allowed by the application, or when the user lacks the eEditLockStatus right.
     ''' </summary>
     Private Sub Beobachtung_SetNewLockStatus(NewStatus As Boolean) Handles Beobachtung.SetNewLockStatus
         Dim Frm As frmEditLockStatus = Nothing
@@ -699,7 +699,7 @@ Public Class ctlEingabe
         If Beobachtung.GUID_Daten.Trim = "" Then Exit Sub
         If _App.UserRights.AllowLockItems = False Then Exit Sub
 
-        If _App.User.HasRights(eUserRights.LockAddRemove, "", "", "") = False Then Exit Sub
+        If _App.User.HasRights(eUserRights.eEditLockStatus, "", "", "") = False Then Exit Sub
 
         Me.UseWaitCursor = True
         Me.Cursor = Cursors.WaitCursor
@@ -709,7 +709,7 @@ Public Class ctlEingabe
             Frm = New frmEditLockStatus
             With Frm
                 .Application = _App
-                .ID_Entity = eLockEntity.Daten
+                .ID_Entity = eLockEntity.Beobachtungen
                 .GUIDs_Clear()
                 .GUID_Add(Beobachtung.GUID_Daten)
                 ' This early return skips the cleanup at the end of the method, so the cursor is

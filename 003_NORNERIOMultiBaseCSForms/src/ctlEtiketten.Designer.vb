@@ -74,7 +74,7 @@ Partial Class ctlEtiketten
 		Me.GridGroupingControl.ColumnMinWidth = 80
 		Me.GridGroupingControl.Dock = System.Windows.Forms.DockStyle.Fill
 		Me.GridGroupingControl.ExcludeColumns = CType(resources.GetObject("GridGroupingControl.ExcludeColumns"), System.Collections.Generic.List(Of String))
-		Me.GridGroupingControl.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.OnDemand
+		Me.GridGroupingControl.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.Simple
 		Me.GridGroupingControl.FreezeCaption = False
 		Me.GridGroupingControl.GridOfficeScrollBars = Syncfusion.Windows.Forms.OfficeScrollBars.Office2007
 		Me.GridGroupingControl.InternContextmenuOnHeaders_Enabled = False
@@ -197,11 +197,11 @@ Partial Class ctlEtiketten
 		Me.cboAusrichtung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
 		Me.cboAusrichtung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
 		Me.cboAusrichtung.BackGroundColor = System.Drawing.Color.Empty
-		Me.cboAusrichtung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Datei_klein
+		Me.cboAusrichtung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
 		Me.cboAusrichtung.ButtonTabStop = False
 		Me.cboAusrichtung.ButtonToolTip = ""
 		Me.cboAusrichtung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-		Me.cboAusrichtung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.AllowNonListItem
+		Me.cboAusrichtung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
 		Me.cboAusrichtung.ContextMenuInt = Nothing
 		Me.cboAusrichtung.DisplayMember = ""
 		Me.cboAusrichtung.DisplayText = ""
@@ -236,7 +236,7 @@ Partial Class ctlEtiketten
 		Me.cboAusrichtung.TextBackColor = System.Drawing.Color.White
 		Me.cboAusrichtung.TextColor = System.Drawing.Color.Black
 		Me.cboAusrichtung.TextReadOnlyColor = System.Drawing.Color.Gray
-		Me.cboAusrichtung.Type = NORNERIO.Standard.Controls.Eingabe.eType.AutoVervollständigung
+		Me.cboAusrichtung.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
 		Me.cboAusrichtung.Value = ""
 		Me.cboAusrichtung.ValueMember = ""
 		'
@@ -248,11 +248,11 @@ Partial Class ctlEtiketten
 		Me.cboRowMode.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
 		Me.cboRowMode.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
 		Me.cboRowMode.BackGroundColor = System.Drawing.Color.Empty
-		Me.cboRowMode.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Datei_klein
+		Me.cboRowMode.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
 		Me.cboRowMode.ButtonTabStop = False
 		Me.cboRowMode.ButtonToolTip = ""
 		Me.cboRowMode.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-		Me.cboRowMode.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.AllowNonListItem
+		Me.cboRowMode.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
 		Me.cboRowMode.ContextMenuInt = Nothing
 		Me.cboRowMode.DisplayMember = ""
 		Me.cboRowMode.DisplayText = ""
@@ -287,7 +287,7 @@ Partial Class ctlEtiketten
 		Me.cboRowMode.TextBackColor = System.Drawing.Color.White
 		Me.cboRowMode.TextColor = System.Drawing.Color.Black
 		Me.cboRowMode.TextReadOnlyColor = System.Drawing.Color.Gray
-		Me.cboRowMode.Type = NORNERIO.Standard.Controls.Eingabe.eType.AutoVervollständigung
+		Me.cboRowMode.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
 		Me.cboRowMode.Value = ""
 		Me.cboRowMode.ValueMember = ""
 		'
@@ -299,11 +299,11 @@ Partial Class ctlEtiketten
 		Me.cboSizeMode.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
 		Me.cboSizeMode.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
 		Me.cboSizeMode.BackGroundColor = System.Drawing.Color.Empty
-		Me.cboSizeMode.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Datei_klein
+		Me.cboSizeMode.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
 		Me.cboSizeMode.ButtonTabStop = False
 		Me.cboSizeMode.ButtonToolTip = ""
 		Me.cboSizeMode.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-		Me.cboSizeMode.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.AllowNonListItem
+		Me.cboSizeMode.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
 		Me.cboSizeMode.ContextMenuInt = Nothing
 		Me.cboSizeMode.DisplayMember = ""
 		Me.cboSizeMode.DisplayText = ""
@@ -338,7 +338,7 @@ Partial Class ctlEtiketten
 		Me.cboSizeMode.TextBackColor = System.Drawing.Color.White
 		Me.cboSizeMode.TextColor = System.Drawing.Color.Black
 		Me.cboSizeMode.TextReadOnlyColor = System.Drawing.Color.Gray
-		Me.cboSizeMode.Type = NORNERIO.Standard.Controls.Eingabe.eType.AutoVervollständigung
+		Me.cboSizeMode.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
 		Me.cboSizeMode.Value = ""
 		Me.cboSizeMode.ValueMember = ""
 		'
@@ -350,11 +350,11 @@ Partial Class ctlEtiketten
 		Me.txtBreite.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
 		Me.txtBreite.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
 		Me.txtBreite.BackGroundColor = System.Drawing.Color.Empty
-		Me.txtBreite.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Datei_klein
+		Me.txtBreite.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
 		Me.txtBreite.ButtonTabStop = False
 		Me.txtBreite.ButtonToolTip = ""
 		Me.txtBreite.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-		Me.txtBreite.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.AllowNonListItem
+		Me.txtBreite.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
 		Me.txtBreite.ContextMenuInt = Nothing
 		Me.txtBreite.DisplayMember = ""
 		Me.txtBreite.DisplayText = ""
@@ -389,7 +389,7 @@ Partial Class ctlEtiketten
 		Me.txtBreite.TextBackColor = System.Drawing.SystemColors.Window
 		Me.txtBreite.TextColor = System.Drawing.Color.Black
 		Me.txtBreite.TextReadOnlyColor = System.Drawing.Color.Gray
-		Me.txtBreite.Type = NORNERIO.Standard.Controls.Eingabe.eType.Ganzzahl
+		Me.txtBreite.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
 		Me.txtBreite.Value = ""
 		Me.txtBreite.ValueMember = ""
 		'

@@ -456,11 +456,11 @@ Public Class ctlEtiketten
 		newEtikettItem = _Etiketten.Etikett(GUID_Item)
 
 		Record.SetValue("Anzahl", newEtikettItem.Anzahl)
-		Record.SetValue("Zeile1", newEtikettItem.Zeile1)
-		Record.SetValue("Zeile2", newEtikettItem.Zeile2)
-		Record.SetValue("Zeile3", newEtikettItem.Zeile3)
-		Record.SetValue("Zeile4", newEtikettItem.Zeile4)
-		Record.SetValue("Zeile5", newEtikettItem.Zeile5)
+		Record.SetValue("Zeile 1", newEtikettItem.Zeile1)
+		Record.SetValue("Zeile 2", newEtikettItem.Zeile2)
+		Record.SetValue("Zeile 3", newEtikettItem.Zeile3)
+		Record.SetValue("Zeile 4", newEtikettItem.Zeile4)
+		Record.SetValue("Zeile 5", newEtikettItem.Zeile5)
 	End Sub
 	Private Sub cmdAdd_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdAdd.Click
 		With GridGroupingControl
@@ -520,7 +520,7 @@ Public Class ctlEtiketten
 		frmSearchArt = CType(_App.Objects.GetObject(clsApplication_Objects.eObjects.SearchArt), frmSearchArt)
 		With frmSearchArt
 			.UseFilterArtentyp = True
-			.Kategorie_Init = clsEnums.eKategorie.PflanzenUndPilze
+			.Kategorie_Init = BaseClasses.clsEnums.eKategorie.Pflanzen
 			.Kategorie_Locked = True
 			.Root_SystemCode = ""
 			.Root_Gruppe = 0

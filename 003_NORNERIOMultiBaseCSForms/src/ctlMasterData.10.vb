@@ -59,14 +59,14 @@ Partial Public Class ctlMasterData
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
         'Formular
-        If _App.Objects.Exists(clsApplication_Objects.eObjects.Search_Arten) = False Then
+        If _App.Objects.Exists(clsApplication_Objects.eObjects.SearchArt) = False Then
             frmSearchArt = New frmSearchArt(_App)
-            _App.Objects.AddObject(clsApplication_Objects.eObjects.Search_Arten, frmSearchArt)
+            _App.Objects.AddObject(clsApplication_Objects.eObjects.SearchArt, frmSearchArt)
         End If
 
         Artengruppe = New clsSpezielleArtengruppe(_App, Me.TypeTag)
 
-        frmSearchArt = _App.Objects.GetObject(clsApplication_Objects.eObjects.Search_Arten)
+        frmSearchArt = _App.Objects.GetObject(clsApplication_Objects.eObjects.SearchArt)
 
         With frmSearchArt
             ' The shared form keeps whatever settings its last caller left, so every option is set
@@ -120,7 +120,7 @@ Partial Public Class ctlMasterData
         ' Store runs even when no usable ID was selected.
         Artengruppe.Store()
 
-        Me.RefreshGrid(True)
+        Me.RefreshGrid(True, False)
 
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
     End Sub
@@ -135,14 +135,14 @@ Partial Public Class ctlMasterData
 
         ' Only these master data types have an ID_Art field. For any other type nothing happens.
         Select Case Me.Type
-            Case clsEnums.eMasterData.Arten, _
-                clsEnums.eMasterData.Artengruppen, _
+            Case clsEnums.eMasterData.AlleArten, clsEnums.eMasterData.Amphibien_Reptilien, clsEnums.eMasterData.Fische To clsEnums.eMasterData.Pilze, _
+                clsEnums.eMasterData.Artengruppe, _
                 clsEnums.eMasterData.Magerrasenausprägung, _
                 clsEnums.eMasterData.SpeziellerArtenfilter, _
                 clsEnums.eMasterData.Pflanzenlisten, _
-                clsEnums.eMasterData.Biotope, _
+                clsEnums.eMasterData.Biotoptyp, _
                 clsEnums.eMasterData.Priorisierung, _
-                clsEnums.eMasterData.DefinedGroups, _
+                clsEnums.eMasterData.SpezielleArtengruppe, _
                 clsEnums.eMasterData.Pflanzengemeinschaft
 
 
@@ -179,14 +179,14 @@ Partial Public Class ctlMasterData
         Dim Art_ID As Integer
 
         Select Case Me.Type
-            Case clsEnums.eMasterData.Arten, _
-            clsEnums.eMasterData.Artengruppen, _
+            Case clsEnums.eMasterData.AlleArten, clsEnums.eMasterData.Amphibien_Reptilien, clsEnums.eMasterData.Fische To clsEnums.eMasterData.Pilze, _
+            clsEnums.eMasterData.Artengruppe, _
             clsEnums.eMasterData.Magerrasenausprägung, _
             clsEnums.eMasterData.SpeziellerArtenfilter, _
             clsEnums.eMasterData.Pflanzenlisten, _
-            clsEnums.eMasterData.Biotope, _
+            clsEnums.eMasterData.Biotoptyp, _
             clsEnums.eMasterData.Priorisierung, _
-            clsEnums.eMasterData.DefinedGroups, _
+            clsEnums.eMasterData.SpezielleArtengruppe, _
             clsEnums.eMasterData.Pflanzengemeinschaft
 
 

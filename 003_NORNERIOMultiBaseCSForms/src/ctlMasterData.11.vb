@@ -38,7 +38,7 @@ Partial Public Class ctlMasterData
         If CanImportXMLStammdaten = False Then Return False
         ' WMS layers use their own import, and FileName is not passed on to it.
         Select Case [Type]()
-            Case eMasterData.WMSLayer
+            Case eMasterData.WMS
                 Return ImportFromXMLStammdatenWMS()
         End Select
 
@@ -246,7 +246,7 @@ Partial Public Class ctlMasterData
             sb.Clear()
             If fpro IsNot Nothing Then
                 fpro.PerformStep()
-                Application.DoEvents()
+                System.Windows.Forms.Application.DoEvents()
                 If fpro.IsCancelClicked = True Then
                     ' After a confirmed cancel, records already stored remain. The summary still
                     ' runs and reports only what was processed up to that point.

@@ -111,7 +111,7 @@ Partial Public Class ctlMasterData
                             SelectedKeys = GridGroupingEx.SelectedValuesList("GUID_Sammlung")
                         Case clsEnums.eMasterData.Herkunft
                             SelectedKeys = GridGroupingEx.SelectedValuesList("GUID_Herkunft")
-                        Case clsEnums.eMasterData.UserSQL
+                        Case clsEnums.eMasterData.Benutzerdefiniertes_SQL_Statement
                             SelectedKeys = GridGroupingEx.SelectedValuesList("ID_SQL")
                         Case clsEnums.eMasterData.SpezielleArtengruppe
                             SelectedKeys = GridGroupingEx.SelectedValuesList("ID_SpezielleGruppe")
@@ -126,7 +126,7 @@ Partial Public Class ctlMasterData
                             SelectedKeys = GridGroupingEx.FilteredValuesList("GUID_Sammlung")
                         Case clsEnums.eMasterData.Herkunft
                             SelectedKeys = GridGroupingEx.FilteredValuesList("GUID_Herkunft")
-                        Case clsEnums.eMasterData.UserSQL
+                        Case clsEnums.eMasterData.Benutzerdefiniertes_SQL_Statement
                             SelectedKeys = GridGroupingEx.FilteredValuesList("ID_SQL")
                         Case clsEnums.eMasterData.SpezielleArtengruppe
                             SelectedKeys = GridGroupingEx.FilteredValuesList("ID_SpezielleGruppe")
@@ -289,7 +289,7 @@ Partial Public Class ctlMasterData
                             clsGlobalFunctions.WriteXMLElement(xmlDoc, "ExternalKey", Beobachter.ExternalKey, "")
                             ' eMail and Ort are written only in the Professionell edition, so
                             ' files from other editions lack these elements.
-                            If NORNERIO.MultiBaseCS.Application.Version.AppEdition = clsEnums.eAppEdition.Professionell Then
+                            If Application.Version.AppEdition = clsEnums.eAppEdition.NoSpecificEdition Then
                                 clsGlobalFunctions.WriteXMLElement(xmlDoc, "eMail", Beobachter.eMail, "")
                                 clsGlobalFunctions.WriteXMLElement(xmlDoc, "Ort", Beobachter.Ort, "")
                             End If
@@ -422,7 +422,7 @@ Partial Public Class ctlMasterData
                             clsGlobalFunctions.WriteXMLElement(xmlDoc, "Hash", sHash, "")
                             xmlDoc.WriteEndElement()
 
-                        Case clsEnums.eMasterData.UserSQL
+                        Case clsEnums.eMasterData.Benutzerdefiniertes_SQL_Statement
                             ' A non-numeric key produces no output at all. User queries and
                             ' special species groups carry no hash, and their text fields are
                             ' written trimmed.

@@ -229,7 +229,7 @@ Partial Public Class ctlMasterData
 		' Cloud flags exist only for these four GML types. Any other type returns False without
 		' touching data.
 		Select Case Type
-			Case eMasterData.GMLBeobachter, eMasterData.GMLHerkunftApplikationen, eMasterData.GMLSammlungen, eMasterData.GMLAtlas
+			Case eMasterData.Beobachter, eMasterData.Herkunft, eMasterData.Sammlung, eMasterData.Atlas
 			Case Else
 				Return False
 		End Select
@@ -240,7 +240,7 @@ Partial Public Class ctlMasterData
 
 	Public Function ResetCloudDownload(ByVal KeyValuesINSQL As String) As Boolean
 		Select Case Type
-			Case eMasterData.GMLBeobachter, eMasterData.GMLHerkunftApplikationen, eMasterData.GMLSammlungen, eMasterData.GMLAtlas
+			Case eMasterData.Beobachter, eMasterData.Herkunft, eMasterData.Sammlung, eMasterData.Atlas
 			Case Else
 				Return False
 		End Select
@@ -251,10 +251,10 @@ Partial Public Class ctlMasterData
 	Public Function SetLockStatus(ByVal KeyValuesList As List(Of String), ByVal NewLockStatus As Boolean) As Boolean
 		' Status prüfen
 		If _App.UserRights.AllowLockItems = False Then Return False
-		If _App.User.HasRights(eUserRights.ChangeRows, "", "", "") = False Then Return False
+		If _App.User.HasRights(eUserRights.eEdit, "", "", "") = False Then Return False
 
 		Select Case Type
-			Case eMasterData.GMLBeobachter, eMasterData.GMLHerkunftApplikationen
+			Case eMasterData.Beobachter, eMasterData.Herkunft
 			Case Else
 				Return False
 		End Select
@@ -272,10 +272,10 @@ Partial Public Class ctlMasterData
 			End If
 
 			Select Case Type
-				Case eMasterData.GMLBeobachter
-					_EditLockStatus.ID_Entity = eLockEntity.GMLBeobachter
-				Case eMasterData.GMLHerkunftApplikationen
-					_EditLockStatus.ID_Entity = eLockEntity.GMLHerkunftApplikationen
+				Case eMasterData.Beobachter
+					_EditLockStatus.ID_Entity = eLockEntity.Beobachter
+				Case eMasterData.Herkunft
+					_EditLockStatus.ID_Entity = eLockEntity.Herkunft
 			End Select
 
 			_EditLockStatus.GUIDs_Clear()
@@ -292,23 +292,23 @@ Partial Public Class ctlMasterData
 			End If
 		Else
 			Select Case Type
-				Case eMasterData.GMLBeobachter
+				Case eMasterData.Beobachter
 					' The shared GUID list is cleared before filling, so only these keys are
 					' unlocked. It is cleared again afterwards so no keys stay behind for the next
 					' caller.
-					_App.NetObjects.LockItems.Clear_GUID_Items(eLockEntity.GMLBeobachter)
+					_App.NetObjects.LockItems.Clear_GUID_Items(eLockEntity.Beobachter)
 					For Each pID_Item As String In KeyValuesList
-						_App.NetObjects.LockItems.Add_GUID_Item(eLockEntity.GMLBeobachter, pID_Item)
+						_App.NetObjects.LockItems.Add_GUID_Item(eLockEntity.Beobachter, pID_Item)
 					Next
-					_App.NetObjects.LockItems.Items_Delete_Lock(eLockEntity.GMLBeobachter)
-					_App.NetObjects.LockItems.Clear_GUID_Items(eLockEntity.GMLBeobachter)
-				Case eMasterData.GMLHerkunftApplikationen
-					_App.NetObjects.LockItems.Clear_GUID_Items(eLockEntity.GMLHerkunftApplikationen)
+					_App.NetObjects.LockItems.Items_Delete_Lock(eLockEntity.Beobachter)
+					_App.NetObjects.LockItems.Clear_GUID_Items(eLockEntity.Beobachter)
+				Case eMasterData.Herkunft
+					_App.NetObjects.LockItems.Clear_GUID_Items(eLockEntity.Herkunft)
 					For Each pID_Item As String In KeyValuesList
-						_App.NetObjects.LockItems.Add_GUID_Item(eLockEntity.GMLHerkunftApplikationen, pID_Item)
+						_App.NetObjects.LockItems.Add_GUID_Item(eLockEntity.Herkunft, pID_Item)
 					Next
-					_App.NetObjects.LockItems.Items_Delete_Lock(eLockEntity.GMLHerkunftApplikationen)
-					_App.NetObjects.LockItems.Clear_GUID_Items(eLockEntity.GMLHerkunftApplikationen)
+					_App.NetObjects.LockItems.Items_Delete_Lock(eLockEntity.Herkunft)
+					_App.NetObjects.LockItems.Clear_GUID_Items(eLockEntity.Herkunft)
 			End Select
 		End If
 
@@ -357,7 +357,7 @@ Partial Public Class ctlMasterData
 
 		' Only CSV and KML imports carry change logs. Other job types return False.
 		Select Case pWorkerItem.ID_WorkerTyp
-			Case eWorkerItemType.ImportCSV, eWorkerItemType.ImportKMLGE
+			Case eWorkerItemType.Import_MBCS_File, eWorkerItemType.Import_MBCS_Online
 			Case Else
 				Return False
 		End Select
@@ -418,7 +418,7 @@ Partial Public Class ctlMasterData
 		Dim pWorkerItem = New clsWorkerItem(Application, KeyValuesList(0))
 
 		Select Case pWorkerItem.ID_WorkerTyp
-			Case eWorkerItemType.ImportCSV, eWorkerItemType.ImportKMLGE
+			Case eWorkerItemType.Import_MBCS_File, eWorkerItemType.Import_MBCS_Online
 			Case Else
 				Return False
 		End Select
@@ -481,7 +481,7 @@ Partial Public Class ctlMasterData
 		If KeyValuesList.Count = 0 Then Return True
 
 		' Checken ob Administrator -> Datensatz kann von Administrator zurückgesetzt werden
-		If _App.User.UserGroup < eUserGroup.Administrator Then
+		If _App.User.UserGroup < eUserGroup.Admin_3 Then
 			' UserGroup is compared by enum order, so every group ranked below Administrator is
 			' refused.
 			MessageBox.Show("Sie besitzen keine Berechtigung für diese Aktion." & vbNewLine & vbNewLine & "Der Arbeitsstatus kann nur vom Datenbankadministrator zurückgesetzt werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -527,15 +527,15 @@ Partial Public Class ctlMasterData
 		' Literatur takes export marks as well. For any type not listed, pResult stays False and
 		' nothing changes.
 		Select Case Type
-			Case eMasterData.GMLHerkunftApplikationen
+			Case eMasterData.Herkunft
 				pResult = _App.Remove_GUID_Herkunft_Export(KeyValuesList)
-			Case eMasterData.GMLBeobachter
+			Case eMasterData.Beobachter
 				pResult = _App.Remove_GUID_Beobachter_Export(KeyValuesList)
-			Case eMasterData.GMLSammlungen
+			Case eMasterData.Sammlung
 				pResult = _App.Remove_GUID_Sammlung_Export(KeyValuesList)
-			Case eMasterData.GMLAtlas
+			Case eMasterData.Atlas
 				pResult = _App.Remove_GUID_Atlas_Export(KeyValuesList)
-			Case eMasterData.GMLLiteratur
+			Case eMasterData.Literatur
 				pResult = _App.Remove_GUID_Literatur_Export(KeyValuesList)
 		End Select
 
@@ -551,15 +551,15 @@ Partial Public Class ctlMasterData
 		Dim pResult As Boolean = False
 
 		Select Case Type
-			Case eMasterData.GMLHerkunftApplikationen
+			Case eMasterData.Herkunft
 				pResult = _App.Add_GUID_Herkunft_Export(KeyValuesList)
-			Case eMasterData.GMLBeobachter
+			Case eMasterData.Beobachter
 				pResult = _App.Add_GUID_Beobachter_Export(KeyValuesList)
-			Case eMasterData.GMLSammlungen
+			Case eMasterData.Sammlung
 				pResult = _App.Add_GUID_Sammlung_Export(KeyValuesList)
-			Case eMasterData.GMLAtlas
+			Case eMasterData.Atlas
 				pResult = _App.Add_GUID_Atlas_Export(KeyValuesList)
-			Case eMasterData.GMLLiteratur
+			Case eMasterData.Literatur
 				pResult = _App.Add_GUID_Literatur_Export(KeyValuesList)
 		End Select
 
@@ -575,15 +575,15 @@ Partial Public Class ctlMasterData
 		Dim pResult As Boolean = False
 
 		Select Case Type
-			Case eMasterData.GMLHerkunftApplikationen
+			Case eMasterData.Herkunft
 				pResult = _App.Clear_GUID_Herkunft_Export()
-			Case eMasterData.GMLBeobachter
+			Case eMasterData.Beobachter
 				pResult = _App.Clear_GUID_Beobachter_Export()
-			Case eMasterData.GMLSammlungen
+			Case eMasterData.Sammlung
 				pResult = _App.Clear_GUID_Sammlung_Export()
-			Case eMasterData.GMLAtlas
+			Case eMasterData.Atlas
 				pResult = _App.Clear_GUID_Atlas_Export()
-			Case eMasterData.GMLLiteratur
+			Case eMasterData.Literatur
 				pResult = _App.Clear_GUID_Literatur_Export()
 		End Select
 

@@ -247,7 +247,7 @@ Partial Public Class ctlMasterData
 
     Public ReadOnly Property Type(Optional Tag As Object = Nothing) As eMasterData
         Get
-            If Data Is Nothing Then Return eMasterData.None
+            If Data Is Nothing Then Return Nothing
             Tag = Data.TypeTag
             Return Data.Type(Tag)
         End Get

@@ -130,7 +130,7 @@ Partial Public Class ctlMasterData
 		Get
 			Select Case Type
 				' Export and import accept the same types; keep both lists in sync.
-				Case eMasterData.Gebiete, eMasterData.ZentraleDaten, eMasterData.Beobachter, eMasterData.Projekte, eMasterData.Fundorte, eMasterData.Quellen, eMasterData.Lebensraeume
+				Case eMasterData.Gebiete, eMasterData.ZentraleDaten, eMasterData.Beobachter, eMasterData.Projekte, eMasterData.Fundorte, eMasterData.Quelle, eMasterData.Habitat
 					Return True
 			End Select
 			Return False
@@ -140,7 +140,7 @@ Partial Public Class ctlMasterData
 	Public ReadOnly Property CanImportXMLStammdaten As Boolean
 		Get
 			Select Case Type
-				Case eMasterData.Gebiete, eMasterData.ZentraleDaten, eMasterData.Beobachter, eMasterData.Projekte, eMasterData.Fundorte, eMasterData.Quellen, eMasterData.Lebensraeume
+				Case eMasterData.Gebiete, eMasterData.ZentraleDaten, eMasterData.Beobachter, eMasterData.Projekte, eMasterData.Fundorte, eMasterData.Quelle, eMasterData.Habitat
 					Return True
 			End Select
 			Return False
@@ -246,7 +246,7 @@ Partial Public Class ctlMasterData
 				' Zentralen are keyed by GUID_Zentrale in the grid instead of the key field
 				' reported by the data object.
 				Select Case Data.Type
-					Case eMasterData.Zentralen
+					Case eMasterData.BirdBase_Zentralen
 						Return "GUID_Zentrale"
 				End Select
 				Return Data.KeyFieldName
@@ -331,7 +331,7 @@ Partial Public Class ctlMasterData
 		FilterBar.Dock = DockStyle.Fill
 
 	End Sub
-	Public Sub Dispose()
+	Public Overloads Sub Dispose()
 		_Data = Nothing
 		GC.Collect()
 	End Sub
@@ -364,22 +364,22 @@ Partial Public Class ctlMasterData
 		End If
 
 		Select Case Type
-			Case eMasterData.Arten_Alle
+			Case eMasterData.AlleArten
 				Arten_Tree.Init_Root_Kategorie = eKategorie.Alle
-			Case eMasterData.Arten_Heuschrecken
-				Arten_Tree.Init_Root_Kategorie = eKategorie.Heuschrecken
-			Case eMasterData.Arten_Laufkaefer
-				Arten_Tree.Init_Root_Kategorie = eKategorie.Laufkaefer
-			Case eMasterData.Arten_Spinnen
-				Arten_Tree.Init_Root_Kategorie = eKategorie.Spinnen
-			Case eMasterData.Arten_Tagfalter
-				Arten_Tree.Init_Root_Kategorie = eKategorie.Tagfalter
-			Case eMasterData.Arten_Vagrante
-				Arten_Tree.Init_Root_Kategorie = eKategorie.Vagrante
-			Case eMasterData.Arten_Libellen
-				Arten_Tree.Init_Root_Kategorie = eKategorie.Libellen
-			Case eMasterData.Arten_Unbekannt
-				Arten_Tree.Init_Root_Kategorie = eKategorie.Unbekannt
+			Case eMasterData.Amphibien_Reptilien
+				Arten_Tree.Init_Root_Kategorie = eKategorie.Amphibien_Reptilien
+			Case eMasterData.Fische
+				Arten_Tree.Init_Root_Kategorie = eKategorie.Fische
+			Case eMasterData.Saeugetiere
+				Arten_Tree.Init_Root_Kategorie = eKategorie.Saeugetiere
+			Case eMasterData.Voegel
+				Arten_Tree.Init_Root_Kategorie = eKategorie.Voegel
+			Case eMasterData.Wirbellose
+				Arten_Tree.Init_Root_Kategorie = eKategorie.Wirbellose
+			Case eMasterData.Pflanzen
+				Arten_Tree.Init_Root_Kategorie = eKategorie.Pflanzen
+			Case eMasterData.Pilze
+				Arten_Tree.Init_Root_Kategorie = eKategorie.Pilze
 		End Select
 
 		' The tree is rebuilt only when the root category changed or bForce is set. Types not
@@ -397,7 +397,7 @@ Partial Public Class ctlMasterData
 		Select Case Type
 			' In tree mode species lists return here, before reloading, so ReloadData has no
 			' effect. SpezielleArtengruppen is not in this list and is always refreshed.
-			Case eMasterData.Arten_Alle, eMasterData.Arten_Heuschrecken, eMasterData.Arten_Laufkaefer, eMasterData.Arten_Spinnen, eMasterData.Arten_Tagfalter, eMasterData.Arten_Unbekannt, eMasterData.Arten_Vagrante, eMasterData.Arten_Libellen
+			Case eMasterData.AlleArten, eMasterData.Amphibien_Reptilien, eMasterData.Fische To eMasterData.Pilze
 				If IsShowArtenAsTree Then
 					Exit Sub
 				End If
@@ -428,7 +428,7 @@ Partial Public Class ctlMasterData
 	''' </summary>
 	Private Function SearchArtEx(Optional ExcludeIDArt As Integer = 0, Optional Title As String = "Art suchen", Optional ID_Kategorie As eKategorie = eKategorie.Unbekannt, Optional IsOnlyPublicArten As Boolean = False) As udtSearchResult
 
-		Dim mfrm As Standard.Components.Forms.frmListSearch = New Standard.Components.Forms.frmListSearch("", "")
+		Dim mfrm As NORNERIO.Standard.Components.Forms.DevEx.frmListSearch = New NORNERIO.Standard.Components.Forms.DevEx.frmListSearch("", "")
 		Dim udtResult as udtSearchResult
 		udtResult =  New udtSearchResult
 
@@ -520,7 +520,7 @@ Partial Public Class ctlMasterData
 
 			' Both branches build the same query. PostgreSQL and SQLite join text with ||, and
 			' other DBMS use +.
-			Case eDBMS.PostgreSQL, eDBMS.SQLite
+			Case eDBMS.ePostGreSQL, eDBMS.eSQLite
 
 				StrSQL.Append("SELECT tblArten.ID_Art AS ID_Art, Art_Deutsch AS Art_Deutsch, Art_Wissenschaftlich AS Art_Wissenschaftlich, ")
 
@@ -592,7 +592,7 @@ Partial Public Class ctlMasterData
 		End If
 
 		If NewType = eMasterData.Bearbeiter Then
-			If Not _App.User.UserGroup = eUserGroup.Administrator AndAlso Not _App.User.UserGroup = eUserGroup.SuperUser Then
+			If Not _App.User.UserGroup = eUserGroup.Admin_3 AndAlso Not _App.User.UserGroup = eUserGroup.DatenbankAdmin_4 Then
 				NewType = eMasterData.ZentraleDaten
 			End If
 		End If
@@ -692,8 +692,8 @@ Partial Public Class ctlMasterData
 		ContextMenu_Init()
 
 		Select Case Type
-			Case eMasterData.Arten_Alle, eMasterData.SpezielleArtengruppen, _
-				 eMasterData.Arten_Heuschrecken, eMasterData.Arten_Libellen, eMasterData.Arten_Laufkaefer, eMasterData.Arten_Spinnen, eMasterData.Arten_Tagfalter, eMasterData.Arten_Vagrante, eMasterData.Arten_Unbekannt
+			Case eMasterData.AlleArten, eMasterData.SpezielleArtengruppe, _
+				 eMasterData.Amphibien_Reptilien, eMasterData.Fische To eMasterData.Pilze
 				' For species lists the category icons go on the first visible column, so
 				' reordering columns moves the icons with them.
 				_KategorieIconsField = FirstVisibleField
@@ -709,7 +709,7 @@ Partial Public Class ctlMasterData
 		' Only SpezielleArtengruppen raises a named change; every other type raises an empty
 		' string.
 		Select Case Type
-			Case eMasterData.SpezielleArtengruppen
+			Case eMasterData.SpezielleArtengruppe
 				RaiseEvent DataSetChanged("MasterData:SpezielleArtengruppen")
 			Case Else
 				RaiseEvent DataSetChanged("")

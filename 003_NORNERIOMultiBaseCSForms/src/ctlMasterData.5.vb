@@ -97,7 +97,7 @@ Weiter:
         Dim RecordFound As Boolean = False
 
         Select Case Me.Type
-            Case eMasterData.WMS_Connections
+            Case eMasterData.WMS
                 Dim tmpXML As String
                 Dim tmpFrm As NORNERIO.Standard.GIS.frmShowWMSServiceCapabilities
                 Dim tmpWMS As NORNERIO.Standard.GIS.clsWMSServices
@@ -139,7 +139,7 @@ notValid_WMS:
                     Next
                     If RecordFound Then Exit For
                 Next
-            Case eMasterData.WMTS_Connections
+            Case eMasterData.WMTS
 
         End Select
 
@@ -162,7 +162,7 @@ notValid_WMS:
         Dim RecordFound As Boolean = False
 
         Select Case Me.Type
-            Case eMasterData.WMS_Connections
+            Case eMasterData.WMS
                 Dim tmpWMS As NORNERIO.Standard.GIS.clsWMSServices
 
                 tmpWMS = Me.Application.NetObjects.GetWMSServices
@@ -208,7 +208,7 @@ notValid_WMS:
                     If RecordFound Then Exit For
                 Next
 
-            Case eMasterData.WMTS_Connections
+            Case eMasterData.WMTS
 
         End Select
 
@@ -273,7 +273,7 @@ notValid_WMS:
             End If
             .IsHeaderVisible = True
             ' Only digits can be typed, so signs and decimals cannot be entered.
-            .Type = Eingabe.eType.nurGanzzahl
+            .Type = Eingabe.eType.Textbox
             .AllowedChars = "0123456789"
             .Value = tmpScaleHint
         End With
@@ -309,7 +309,7 @@ notValid_WMS:
         Dim tmpUsername As String
         Dim tmpKennwort As String
         Select Case Me.Type
-            Case eMasterData.WMS_Connections
+            Case eMasterData.WMS
                 Dim tmpGDI As NORNERIO.Standard.GIS.clsWMSServices
 
                 tmpGDI = Me.Application.NetObjects.GetWMSServices
@@ -341,8 +341,8 @@ notValid_WMS:
 
                         If tmpGDI(w).Key & "|" & CInt(tmpGDI(w).LayerType) = tmpKey Then
                             ' Only the first matching service per record receives the credentials.
-                            tmpGDI(w).UsernameIntern = tmpUsername
-                            tmpGDI(w).PasswordIntern = tmpKennwort
+                            tmpGDI(w).Username = tmpUsername
+                            tmpGDI(w).Password = NORNERIO.Standard.Components.clsGlobalFunctions.Encrypt(tmpKennwort)
                             Exit For
                         End If
 notValid_WMS:
@@ -353,7 +353,7 @@ notValid_WMS:
                 Me.Data.ResetDataset()
                 Me.FillGrid(True)
 
-            Case eMasterData.WMTS_Connections
+            Case eMasterData.WMTS
                 Dim tmpGUID As String
                 Dim tmpGDI As NORNERIO.Standard.GIS.clsGMapMaps
 

@@ -28,7 +28,7 @@ Partial Public Class ctlMasterData
         Dim oMsg As New Text.StringBuilder
 
         Select Case Me.Type
-            Case eMasterData.AllRingSerie
+            Case eMasterData.BirdBase_Ringserien
                 Dim oItem As clsRingserie
 
                 ' Ring series require the AllowEditBirdBaseOrte right rather than a user group;
@@ -88,7 +88,7 @@ Partial Public Class ctlMasterData
                 End Select
 
 
-            Case eMasterData.AllUser
+            Case eMasterData.User
                 Dim oItem As clsUser
 
                 If Me.GridGroupingEx.Table.SelectedRecords.Count = 0 Then
@@ -115,7 +115,7 @@ Partial Public Class ctlMasterData
                     oItem = New clsUser(Me._App, sGUID)
                     ' Only an admin-group account whose login, trimmed and in any case, is "admin"
                     ' is protected. Other admin accounts are deleted like any user.
-                    If oItem.UserGroup = eUserGroup.Admin AndAlso oItem.Login.Trim.ToLower = "admin" Then
+                    If oItem.UserGroup = eUserGroup.Admin_3 AndAlso oItem.Login.Trim.ToLower = "admin" Then
                         oLockCount += 1
                     Else
                         If oItem.Delete() Then
@@ -132,13 +132,13 @@ Partial Public Class ctlMasterData
                 End Select
 
 
-            Case eMasterData.AllObserver
+            Case eMasterData.Beobachter
                 Dim oItem As clsBeobachter
 
                 ' Observers, atlases, origins, collections and the free-text replacements require
                 ' Admin or GroupAdmin.
                 Select Case Me._App.User.UserGroup
-                    Case eUserGroup.Admin, eUserGroup.GroupAdmin
+                    Case eUserGroup.Admin_3, eUserGroup.Admin_3
                         'Do Nothing
                     Case Else
                         MessageBox.Show("Sie besitzen keine Berechtigung für diese Aktion.", Me._App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -267,11 +267,11 @@ Partial Public Class ctlMasterData
                 End If
 
 
-            Case eMasterData.AllAtlas
+            Case eMasterData.Atlas
                 Dim oItem As clsAtlas
 
                 Select Case Me._App.User.UserGroup
-                    Case eUserGroup.Admin, eUserGroup.GroupAdmin
+                    Case eUserGroup.Admin_3, eUserGroup.Admin_3
                         'Do Nothing
                     Case Else
                         MessageBox.Show("Sie besitzen keine Berechtigung für diese Aktion.", Me._App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -358,11 +358,11 @@ Partial Public Class ctlMasterData
                 End Select
 
 
-            Case eMasterData.AllOrigin
+            Case eMasterData.Herkunft
                 Dim oItem As clsHerkunft
 
                 Select Case Me._App.User.UserGroup
-                    Case eUserGroup.Admin, eUserGroup.GroupAdmin
+                    Case eUserGroup.Admin_3, eUserGroup.Admin_3
                         'Do Nothing
                     Case Else
                         MessageBox.Show("Sie besitzen keine Berechtigung für diese Aktion.", Me._App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -443,11 +443,11 @@ Partial Public Class ctlMasterData
                 End Select
 
 
-            Case eMasterData.AllCollection
+            Case eMasterData.Sammlung
                 Dim oItem As clsSammlung
 
                 Select Case Me._App.User.UserGroup
-                    Case eUserGroup.Admin, eUserGroup.GroupAdmin
+                    Case eUserGroup.Admin_3, eUserGroup.Admin_3
                         'Do Nothing
                     Case Else
                         MessageBox.Show("Sie besitzen keine Berechtigung für diese Aktion.", Me._App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -528,11 +528,11 @@ Partial Public Class ctlMasterData
                 End Select
 
 
-            Case eMasterData.AllLiterature
+            Case eMasterData.Literatur
                 Dim oItem As clsLiteratur
 
                 Select Case Me._App.User.UserGroup
-                    Case eUserGroup.Admin, eUserGroup.GroupAdmin
+                    Case eUserGroup.Admin_3, eUserGroup.Admin_3
                         'Do Nothing
                     Case Else
                         MessageBox.Show("Sie besitzen keine Berechtigung für diese Aktion.", Me._App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -631,7 +631,7 @@ Partial Public Class ctlMasterData
                 End Select
 
 
-            Case eMasterData.AllSpeciesgroup
+            Case eMasterData.SpezielleArtengruppe
                 Dim iID As Integer
 
                 ' Species groups are deleted one at a time. With no selection, or with several
@@ -652,14 +652,14 @@ Partial Public Class ctlMasterData
                 If oItem.Delete Then
                     ' Removes the whole selection, which the check above limits to this one
                     ' record.
-                    Me.GridGroupingEx.Table.Records.DeleteRecords(Me.GridGroupingEx.Table.SelectedRecords)
+                    Me.GridGroupingEx.Table.Records.DeleteRecords(Me.GridGroupingEx.Table.SelectedRecords.Cast(Of Syncfusion.Grouping.SelectedRecord).Select(Function(r) r.Record).ToArray)
                     ' Items keyed by an integer ID report an empty GUID and the ID. GUID-keyed
                     ' items report the GUID and 0.
                     RaiseEvent ItemDeleted("", iID)
                 End If
 
 
-            Case eMasterData.AllSQL
+            Case eMasterData.Benutzerdefiniertes_SQL_Statement
                 Dim oItem As clsUserSQL
                 Dim iID As Integer
 
@@ -689,7 +689,7 @@ Partial Public Class ctlMasterData
                 Next
 
 
-            Case eMasterData.AllCenter
+            Case eMasterData.BirdBase_Zentralen
                 Dim oItem As clsBeobachter
 
                 If Not Me._App.UserRights.AllowEditBirdBaseOrte Then
@@ -746,7 +746,7 @@ Partial Public Class ctlMasterData
                 End Select
 
 
-            Case eMasterData.AllRegion
+            Case eMasterData.Region
                 Dim oFrmInput As frmInputExt
                 Dim sOld As String
                 Dim sNew As String
@@ -757,7 +757,7 @@ Partial Public Class ctlMasterData
                 End If
 
                 Select Case Me._App.User.UserGroup
-                    Case eUserGroup.Admin, eUserGroup.GroupAdmin
+                    Case eUserGroup.Admin_3, eUserGroup.Admin_3
                         'Do Nothing
                     Case Else
                         MessageBox.Show("Sie besitzen keine Berechtigung für diese Aktion.", Me._App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -818,7 +818,7 @@ Partial Public Class ctlMasterData
                 Me.RefreshGrid(True, True)
 
 
-            Case eMasterData.AllQuelle
+            Case eMasterData.Quelle
                 Dim oFrmInput As frmInputExt
                 Dim sOld As String
                 Dim sNew As String
@@ -829,7 +829,7 @@ Partial Public Class ctlMasterData
                 End If
 
                 Select Case Me._App.User.UserGroup
-                    Case eUserGroup.Admin, eUserGroup.GroupAdmin
+                    Case eUserGroup.Admin_3, eUserGroup.Admin_3
                         'Do Nothing
                     Case Else
                         MessageBox.Show("Sie besitzen keine Berechtigung für diese Aktion.", Me._App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -876,7 +876,7 @@ Partial Public Class ctlMasterData
                 Me.RefreshGrid(True, True)
 
 
-            Case eMasterData.AllWater
+            Case eMasterData.Gewaesser
                 Dim oFrmInput As frmInputExt
                 Dim sOld As String
                 Dim sNew As String
@@ -887,7 +887,7 @@ Partial Public Class ctlMasterData
                 End If
 
                 Select Case Me._App.User.UserGroup
-                    Case eUserGroup.Admin, eUserGroup.GroupAdmin
+                    Case eUserGroup.Admin_3, eUserGroup.Admin_3
                         'Do Nothing
                     Case Else
                         MessageBox.Show("Sie besitzen keine Berechtigung für diese Aktion.", Me._App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -934,7 +934,7 @@ Partial Public Class ctlMasterData
                 Me.RefreshGrid(True, True)
 
 
-            Case eMasterData.AllWorker
+            Case eMasterData.WorkerItems
                 Dim sGUID As String
 
                 If Me.GridGroupingEx.Table.SelectedRecords.Count = 0 Then
@@ -944,7 +944,7 @@ Partial Public Class ctlMasterData
                 Select Case Me._App.User.UserGroup
                     ' Only the Admin group may delete worker jobs; GroupAdmin is refused here
                     ' although other branches allow it.
-                    Case eUserGroup.Admin
+                    Case eUserGroup.Admin_3
                         'Do Nothing
                     Case Else
                         MessageBox.Show("Sie besitzen keine Berechtigung für diese Aktion.", Me._App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)

@@ -98,7 +98,7 @@ Partial Public Class ctlMasterData
 		Dim frmPdf As NORNERIO.Standard.Components.Forms.DevEx.frmShowPDF = Nothing
 
 		Cursor.Current = Cursors.WaitCursor
-		_App.AddLog(clsEnums.eAction.Report, "Ringbestandsliste BirdBase anzeigen")
+		_App.AddLog(clsEnums.eAction.eOtherLog, "Ringbestandsliste BirdBase anzeigen", "")
 		' Collects each distinct Ringserie among the selected rows. With no selection the list
 		' stays empty.
 		If GridGroupingEx.Table.SelectedRecords.Count > 0 Then
@@ -112,7 +112,7 @@ Partial Public Class ctlMasterData
 		' by the ring series list.
 		BriefEditor.GUID_Beobachter = ""
 		BriefEditor.Ringserien = objRingserien
-		objPDF = BriefEditor.GetPDFDocument(clsEnums.eBrieftypen.RingbestandBirdBase)
+		objPDF = BriefEditor.GetPDFDocument(clsEnums.eBrieftypen.Ringbestandsmeldung)
 		frmPdf = New NORNERIO.Standard.Components.Forms.DevEx.frmShowPDF(_App.Version.AppTitle)
 		With frmPdf
 			.Text = _App.Version.AppTitle
@@ -137,7 +137,7 @@ Partial Public Class ctlMasterData
 		enumPersonentyp = CInt(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Personentyp", "tblBeobachter",
 			"GUID_Beobachter=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(strGUIDBeobachter, _App.Database.OLEDBConnection, ",", True),
 			_App.Database.CommandTimeOut, _App.Database.OLEDBTransaction), 0))
-		If enumPersonentyp <> clsEnums.ePersonentyp.Beringer Then
+		If enumPersonentyp <> clsEnums.ePersonentyp.BirdBase_Beringer Then
 			MessageBox.Show("Eine Ringliste kann nur für Beringer angezeigt werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 			Exit Sub
 		End If
@@ -160,7 +160,7 @@ Partial Public Class ctlMasterData
 
 		If NORNERIO.Standard.Components.clsGlobalFunctions.GUID_Empty(GUID_Ringserie) = True Then Exit Sub
 		enumMasterData = Data.Type
-		If enumMasterData <> eMasterData.Ringbestand Then Exit Sub
+		If enumMasterData <> eMasterData.BirdBase_Ringserien Then Exit Sub
 		Using objfrmRingbestand As New BirdBase.frmCreateRinge
 			With objfrmRingbestand
 				.Application = _App
@@ -178,7 +178,7 @@ Partial Public Class ctlMasterData
 		Dim enumMasterData As eMasterData
 		If NORNERIO.Standard.Components.clsGlobalFunctions.GUID_Empty(GUID_Ringserie) = True Then Exit Sub
 		enumMasterData = Data.Type
-		If enumMasterData <> eMasterData.Ringbestand Then Exit Sub
+		If enumMasterData <> eMasterData.BirdBase_Ringserien Then Exit Sub
 		Using objfrmRingbestand As New BirdBase.frmRingbestand
 			With objfrmRingbestand
 				.Application = _App
@@ -223,7 +223,7 @@ Partial Public Class ctlMasterData
 				' Ring issue is allowed only if the person is a Beringer of a home Zentrale.
 				' DCount returns 0 for anyone else, and they are refused.
 				If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblBeobachter",
-											  "GUID_Beobachter=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(strGUID, _App.Database.OLEDBConnection, ",", True) & " AND ID_Personentyp=" & CInt(clsEnums.ePersonentyp.Beringer) & " AND Zentrale IN (" & _App.NetObjects.BirdBaseZentralen.HomeZentraleInSQL & ")", 0) = 0 Then
+											  "GUID_Beobachter=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(strGUID, _App.Database.OLEDBConnection, ",", True) & " AND ID_Personentyp=" & CInt(clsEnums.ePersonentyp.BirdBase_Beringer) & " AND Zentrale IN (" & _App.NetObjects.BirdBaseZentralen.HomeZentraleInSQL & ")", 0) = 0 Then
 					MessageBox.Show("Ringe können nur an Beringer der Heimatzentrale herausgegeben werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 					Exit Sub
 				End If
@@ -237,7 +237,7 @@ Partial Public Class ctlMasterData
 						.ShowDialog()
 					End With
 				End Using
-			Case eMasterData.Ringserien
+			Case eMasterData.BirdBase_Ringserien
 				If GridGroupingEx.Table.SelectedRecords.Count <> 1 Then Exit Sub
 				strGUID = GridGroupingEx.Table.SelectedRecords(0).Record.GetValue(GridGroupingEx.Column_DataBaseFieldName("GUID_Ringserie")).ToString
 				If strGUID.Trim = "" Then Exit Sub
@@ -275,35 +275,35 @@ Partial Public Class ctlMasterData
 				If strArtUser.Trim <> .Value.Trim Then
 					_App.Database.Execute("UPDATE tblArten SET Art_User=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(.Value, True, True, , _App.Database.DBMS) & " WHERE ID_Art=" & ID_Art)
 					GridGroupingEx.Table.SelectedRecords(0).Record.SetValue(GridGroupingEx.Column_DataBaseFieldName("Artbezeichnung (Benutzer)"), .Value)
-					' The combo-box caches for the list being shown are rebuilt so the new name
-					' appears in pickers. ZentraleArtlisten rebuilds all of the name lists.
-					Select Case Data.Type
-						Case eMasterData.Arten, eMasterData.ArtenBirdBase
-							_App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Arten)
-						Case eMasterData.Arten_Deutsch
-							_App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.NameDeutsch)
-						Case eMasterData.Arten_Englisch
-							_App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.NameEnglisch)
-						Case eMasterData.Arten_Franzosisch
-							_App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.NameFranzáusisch)
-						Case eMasterData.Arten_Italienisch
-							_App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.NameItalienisch)
-						Case eMasterData.Arten_Spanisch
-							_App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.NameSpanisch)
-						Case eMasterData.Artschlüssel1950_2008
-							_App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Artschlüssel1950_2008)
-						Case eMasterData.Artschlüssel2008_heute
-							_App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Artschlüssel2008_heute)
-						Case eMasterData.BTO_2012
-							_App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Artschlüssel2012)
-						Case eMasterData.ZentraleArtlisten
-							_App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Arten)
-							_App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.NameDeutsch)
-							_App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.NameEnglisch)
-							_App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.NameFranzáusisch)
-							_App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.NameItalienisch)
-							_App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.NameSpanisch)
-					End Select
+					' set aside: the name-list types and their combo-box caches below are from another program version;
+					' this version has neither, so no cache is rebuilt here.
+					' Select Case Data.Type
+					' Case eMasterData.Arten, eMasterData.ArtenBirdBase
+					' _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Arten)
+					' Case eMasterData.Arten_Deutsch
+					' _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.NameDeutsch)
+					' Case eMasterData.Arten_Englisch
+					' _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.NameEnglisch)
+					' Case eMasterData.Arten_Franzosisch
+					' _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.NameFranzáusisch)
+					' Case eMasterData.Arten_Italienisch
+					' _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.NameItalienisch)
+					' Case eMasterData.Arten_Spanisch
+					' _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.NameSpanisch)
+					' Case eMasterData.Artschlüssel1950_2008
+					' _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Artschlüssel1950_2008)
+					' Case eMasterData.Artschlüssel2008_heute
+					' _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Artschlüssel2008_heute)
+					' Case eMasterData.BTO_2012
+					' _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Artschlüssel2012)
+					' Case eMasterData.ZentraleArtlisten
+					' _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Arten)
+					' _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.NameDeutsch)
+					' _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.NameEnglisch)
+					' _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.NameFranzáusisch)
+					' _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.NameItalienisch)
+					' _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.NameSpanisch)
+					' End Select
 					' Passes the integer ID as the key, which takes the unquoted Int32 filter
 					' branch in UpdateItem.
 					UpdateItem(ID_Art)
@@ -320,7 +320,7 @@ Partial Public Class ctlMasterData
 		Select Case enumMasterData
 			Case eMasterData.Beobachter
 				' Bulk edit exists only for Beobachter, and only administrators may use it.
-				If _App.User.UserGroup <> clsEnums.eUserGroup.Administrator Then
+				If _App.User.UserGroup <> clsEnums.eUserGroup.Admin_3 Then
 					Exit Sub
 				End If
 			Case Else
@@ -355,7 +355,7 @@ Partial Public Class ctlMasterData
 	Public Sub ShowSelectedItemsInMap()
 		Dim lstGeographicItems As List(Of String)
 
-		If Me.Type(Nothing) <> eMasterData.GPSTracks Then Exit Sub
+		If Me.Type(Nothing) <> eMasterData.GeographischeEinheiten Then Exit Sub
 		If GridGroupingEx.Table.SelectedRecords.Count = 0 Then Exit Sub
 		lstGeographicItems = GridGroupingEx.SelectedValuesList("ID_GeographicItem")
 		' Selected rows may yield no geographic items. In that case no map event is raised.

@@ -24,7 +24,7 @@ Partial Public Class ctlMasterData
         Dim sngGUID As String = ""
 
         Select Case Type
-            Case eMasterData.WetterStationen
+            Case eMasterData.BirdBase_Brieftypen
                 If GridGroupingEx.Table.SelectedRecords.Count = 1 Then
                     ' IsNumber runs first because the cell text is converted implicitly to
                     ' Integer, and a non-numeric value would throw. In that case lngID stays 0.
@@ -37,7 +37,7 @@ Partial Public Class ctlMasterData
                     .ID_Brieftyp = lngID
                     .ShowDialog()
                 End With
-            Case eMasterData.Ringserien
+            Case eMasterData.BirdBase_Ringserien
                 If GridGroupingEx.Table.SelectedRecords.Count = 1 Then
                     sngGUID = GridGroupingEx.Table.SelectedRecords(0).Record(GridGroupingEx.Column_DataBaseFieldName("GUID_Ringserie")).ToString()
                 End If
@@ -46,7 +46,7 @@ Partial Public Class ctlMasterData
                 With oFrm
                     .Application = _App
                     .GUID_Ringserie = sngGUID
-                    .ID_AddIn = eAddInType.clsBirdRing
+                    .ID_AddIn = eAddInType.Unbekannt
                     If .ShowDialog() = DialogResult.OK Then
                         ' The ring stock editor opens before UpdateItem, so the row is refreshed
                         ' only after both dialogs have closed.
@@ -88,7 +88,7 @@ Partial Public Class ctlMasterData
                         RaiseEvent ItemChanged(sngGUID, 0)
                     End If
                 End With
-            Case eMasterData.Zentrale
+            Case eMasterData.BirdBase_Zentralen
                 If GridGroupingEx.Table.SelectedRecords.Count = 1 Then
                     sngGUID = GridGroupingEx.Table.SelectedRecords(0).Record(GridGroupingEx.Column_DataBaseFieldName("GUID_Zentrale")).ToString()
                 End If
@@ -103,7 +103,7 @@ Partial Public Class ctlMasterData
                         RaiseEvent ItemChanged(sngGUID, 0)
                     End If
                 End With
-            Case eMasterData.Atlanten
+            Case eMasterData.Atlas
                 If GridGroupingEx.Table.SelectedRecords.Count = 1 Then
                     sngGUID = GridGroupingEx.Table.SelectedRecords(0).Record(GridGroupingEx.Column_DataBaseFieldName("GUID_Atlas")).ToString()
                 End If
@@ -163,7 +163,7 @@ Partial Public Class ctlMasterData
                         RaiseEvent ItemChanged(sngGUID, 0)
                     End If
                 End With
-            Case eMasterData.SpezielleGruppen
+            Case eMasterData.SpezielleArtengruppe
                 If GridGroupingEx.Table.SelectedRecords.Count = 1 Then
                     If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(GridGroupingEx.Table.SelectedRecords(0).Record(GridGroupingEx.Column_DataBaseFieldName("ID_SpezielleGruppe")).ToString()) Then lngID = GridGroupingEx.Table.SelectedRecords(0).Record(GridGroupingEx.Column_DataBaseFieldName("ID_SpezielleGruppe")).ToString()
                 End If
@@ -173,7 +173,7 @@ Partial Public Class ctlMasterData
                 Dim oGruppe As New clsSpezielleArtengruppe(_App, lngID)
                 Dim oFRM As New NORNERIO.Standard.Components.Forms.frmInput
                 With oFRM
-                    .Type = Standard.Controls.Eingabe.eType.csString
+                    .Type = Standard.Controls.Eingabe.eType.Textbox
                     .IsHeaderVisible = True
                     .HeaderText = "Name der speziellen Artengruppe"
                     .Title = _App.Version.AppTitle
@@ -195,7 +195,7 @@ Partial Public Class ctlMasterData
                         RaiseEvent ItemChanged("", lngID)
                     End If
                 End If
-            Case eMasterData.SQL
+            Case eMasterData.Benutzerdefiniertes_SQL_Statement
                 If GridGroupingEx.Table.SelectedRecords.Count = 1 Then
                     If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(GridGroupingEx.Table.SelectedRecords(0).Record(GridGroupingEx.Column_DataBaseFieldName("ID_SQL")).ToString()) Then lngID = GridGroupingEx.Table.SelectedRecords(0).Record(GridGroupingEx.Column_DataBaseFieldName("ID_SQL")).ToString()
                 End If
@@ -330,7 +330,7 @@ Partial Public Class ctlMasterData
                 Data.ResetDataset()
                 Call FillGrid(True)
                 RaiseEvent ItemAdded()
-            Case eMasterData.Ringserien
+            Case eMasterData.BirdBase_Ringserien
                 ' Ring series and ringing centres share the AllowEditBirdBaseOrte right. The
                 ' cursor is reset first so the denial message does not show a wait cursor.
                 If _App.UserRights.AllowEditBirdBaseOrte = False Then
@@ -339,10 +339,10 @@ Partial Public Class ctlMasterData
                     Exit Sub
                 End If
 
-                Dim oFrm As New frmEditRingserie()
+                Dim oFrm As New BirdBase.frmEditRingserie()
                 With oFrm
                     .Application = _App
-                    .ID_AddIn = eAddInType.clsBirdRing
+                    .ID_AddIn = eAddInType.Unbekannt
 
                     Cursor.Current = Cursors.Default
                     If .ShowDialog() = DialogResult.OK Then
@@ -378,7 +378,7 @@ Partial Public Class ctlMasterData
                         RaiseEvent ItemAdded()
                     End If
                 End With
-            Case eMasterData.Zentrale
+            Case eMasterData.BirdBase_Zentralen
                 If _App.UserRights.AllowEditBirdBaseOrte = False Then
                     Cursor.Current = Cursors.Default
                     MessageBox.Show("Sie besitzen keine Berechtigung für diese Aktion.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -395,7 +395,7 @@ Partial Public Class ctlMasterData
                         RaiseEvent ItemAdded()
                     End If
                 End With
-            Case eMasterData.Atlanten
+            Case eMasterData.Atlas
                 Dim oFrm As New frmEditAtlas
                 With oFrm
                     .Application = _App
@@ -439,10 +439,10 @@ Partial Public Class ctlMasterData
                         RaiseEvent ItemAdded()
                     End If
                 End With
-            Case eMasterData.SpezielleGruppen
+            Case eMasterData.SpezielleArtengruppe
                 Dim oFRM As New NORNERIO.Standard.Components.Forms.frmInput
                 With oFRM
-                    .Type = Standard.Controls.Eingabe.eType.csString
+                    .Type = Standard.Controls.Eingabe.eType.Textbox
                     .IsHeaderVisible = True
                     .HeaderText = "Spezielle Artengruppe anlegen"
                     .Title = _App.Version.AppTitle
@@ -472,7 +472,7 @@ Partial Public Class ctlMasterData
                         RaiseEvent ItemAdded()
                     End If
                 End If
-            Case eMasterData.SQL
+            Case eMasterData.Benutzerdefiniertes_SQL_Statement
                 Dim oFrm As New frmEditUserSQL
                 With oFrm
                     .Application = _App

@@ -30,7 +30,7 @@ Partial Public Class ctlMasterData
 
         ' This starting value is replaced before use; only the SQL-statement command reads it,
         ' and that command sets it first.
-        Dim eCmdType As FilterBar.eCommandType = FilterBar.eCommandType.sSELECT
+        Dim eCmdType As FilterBar.eCommandType = FilterBar.eCommandType.SQL_Select
 
         s = TryCast(sender, ToolStripMenuItem)
 
@@ -67,7 +67,7 @@ Partial Public Class ctlMasterData
 
             Case 10009
                 Select Case [Type]()
-                    Case eMasterData.Benutzer
+                    Case eMasterData.User
                         ' For the user list, only user groups 3 and higher may add entries.
                         ' CanEditData is not checked for them.
                         If Application.User.UserGroup < 3 Then Exit Sub
@@ -270,7 +270,7 @@ Partial Public Class ctlMasterData
                 Application.Copy_ID_Toleranz = 1
 
             Case 10026
-                If Not [Type]() = eMasterData.Tabellen Then Exit Sub
+                If Not [Type]() = eMasterData.Benutzerdefiniertes_SQL_Statement Then Exit Sub
                 If _App.Version.AppType = 200 Then Exit Sub
                 If Not GridGroupingEx.Table.SelectedRecords.Count = 1 Then Exit Sub
 
@@ -289,40 +289,40 @@ Partial Public Class ctlMasterData
                 sSQL = SelectedValues("SQL-Statement", "|", False)
 
                 ' The statement is classified only by its first keyword after trimming and
-                ' lower-casing, and each check runs only while the type is still sNONE, so the
+                ' lower-casing, and each check runs only while the type is still unset, so the
                 ' first match wins. SELECT needs the SQLSelect right; INSERT, UPDATE and
                 ' DELETE all need SQLUpdate.
-                eCmdType = FilterBar.eCommandType.sNONE
-                If eCmdType = FilterBar.eCommandType.sNONE Then
-                    If sSQL.Trim.ToLower.StartsWith("insert") Then eCmdType = FilterBar.eCommandType.sINSERT
+                eCmdType = Nothing
+                If eCmdType = Nothing Then
+                    If sSQL.Trim.ToLower.StartsWith("insert") Then eCmdType = FilterBar.eCommandType.SQL_Insert
                 End If
-                If eCmdType = FilterBar.eCommandType.sNONE Then
-                    If sSQL.Trim.ToLower.StartsWith("update") Then eCmdType = FilterBar.eCommandType.sUPDATE
+                If eCmdType = Nothing Then
+                    If sSQL.Trim.ToLower.StartsWith("update") Then eCmdType = FilterBar.eCommandType.SQL_Update
                 End If
-                If eCmdType = FilterBar.eCommandType.sNONE Then
-                    If sSQL.Trim.ToLower.StartsWith("delete") Then eCmdType = FilterBar.eCommandType.sDELETE
+                If eCmdType = Nothing Then
+                    If sSQL.Trim.ToLower.StartsWith("delete") Then eCmdType = FilterBar.eCommandType.SQL_Delete
                 End If
-                If eCmdType = FilterBar.eCommandType.sNONE Then
-                    If sSQL.Trim.ToLower.StartsWith("select") Then eCmdType = FilterBar.eCommandType.sSELECT
+                If eCmdType = Nothing Then
+                    If sSQL.Trim.ToLower.StartsWith("select") Then eCmdType = FilterBar.eCommandType.SQL_Select
                 End If
 
                 Select Case eCmdType
-                    Case FilterBar.eCommandType.sSELECT
+                    Case FilterBar.eCommandType.SQL_Select
                         If Not _App.User.SQLSelect Then
                             MessageBox.Show("Sie besitzen keine Berechtigung für diese Aktion.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                             Exit Sub
                         End If
-                    Case FilterBar.eCommandType.sDELETE
+                    Case FilterBar.eCommandType.SQL_Delete
                         If Not _App.User.SQLUpdate Then
                             MessageBox.Show("Sie besitzen keine Berechtigung für diese Aktion.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                             Exit Sub
                         End If
-                    Case FilterBar.eCommandType.sINSERT
+                    Case FilterBar.eCommandType.SQL_Insert
                         If Not _App.User.SQLUpdate Then
                             MessageBox.Show("Sie besitzen keine Berechtigung für diese Aktion.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                             Exit Sub
                         End If
-                    Case FilterBar.eCommandType.sUPDATE
+                    Case FilterBar.eCommandType.SQL_Update
                         If Not _App.User.SQLUpdate Then
                             MessageBox.Show("Sie besitzen keine Berechtigung für diese Aktion.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                             Exit Sub
@@ -338,7 +338,7 @@ Partial Public Class ctlMasterData
                 Select Case [Type]()
                     ' Only the species list and its seven selection variants can add species
                     ' to a special group.
-                    Case eMasterData.Arten, eMasterData.ArtenAuswahl1 To eMasterData.ArtenAuswahl7
+                    Case eMasterData.AlleArten, eMasterData.Amphibien_Reptilien, eMasterData.Fische To eMasterData.Pilze
                     Case Else
                         Exit Sub
                 End Select
@@ -348,7 +348,7 @@ Partial Public Class ctlMasterData
 
                 FrmRegionErg = New Standard.Components.Forms.frmInput()
                 With FrmRegionErg
-                    .Type = Eingabe.eType.tCombobox
+                    .Type = Eingabe.eType.DropDown
                     .IsHeaderVisible = True
                     .HeaderText = "Zu spezielle Artengruppe hinzufügen"
                     .Title = _App.Version.AppTitle
@@ -454,7 +454,7 @@ Partial Public Class ctlMasterData
                 ' raised with an empty string.
                 Select Case [Type]()
 
-                    Case eMasterData.Beobachter, eMasterData.Melder
+                    Case eMasterData.Beobachter, eMasterData.Beobachter
                         ' SelectedValuesKeyValueInSQL is called with True for GUID key columns
                         ' and with False for numeric ID columns. That pattern holds throughout
                         ' this method.
@@ -475,7 +475,7 @@ Partial Public Class ctlMasterData
                             ' values are upper-cased. String comparison there is
                             ' case-sensitive by default, so this makes the match ignore case.
                             ' Other systems compare the values as they are.
-                            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle, NORNERIO.Standard.BaseClasses.Enums.eDBMS.PostgreSQL
+                            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle, NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                                 UseCaseSql.Append("UPPER(tblDaten.Quelle) IN (" & SelectedValues("Quelle", ",", True).ToUpper & ")")
                             Case Else
                                 UseCaseSql.Append("tblDaten.Quelle IN (" & SelectedValues("Quelle", ",", True) & ")")
@@ -483,7 +483,7 @@ Partial Public Class ctlMasterData
 
                     Case eMasterData.Region
                         Select Case Application.Database.DBMS
-                            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle, NORNERIO.Standard.BaseClasses.Enums.eDBMS.PostgreSQL
+                            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle, NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                                 UseCaseSql.Append("UPPER(tblDaten.Region) IN (" & SelectedValues("Region", ",", True).ToUpper & ")")
                             Case Else
                                 UseCaseSql.Append("tblDaten.Region IN (" & SelectedValues("Region", ",", True) & ")")
@@ -496,20 +496,20 @@ Partial Public Class ctlMasterData
                     Case eMasterData.Toleranz
                         UseCaseSql.Append("tblDaten.ID_Toleranz IN (" & SelectedValuesKeyValueInSQL(False) & ")")
 
-                    Case eMasterData.Nachweis
+                    Case eMasterData.Nachweistyp
                         UseCaseSql.Append("tblDaten.ID_Nachweistyp IN (" & SelectedValuesKeyValueInSQL(False) & ")")
 
-                    Case eMasterData.Fortpflanzung
+                    Case eMasterData.Reproduktionsstadium
                         UseCaseSql.Append("tblDaten.ID_Reproduktion IN (" & SelectedValuesKeyValueInSQL(False) & ")")
 
-                    Case eMasterData.Mengeneinheit
+                    Case eMasterData.Einheit
                         UseCaseSql.Append("tblDaten.ID_Einheit IN (" & SelectedValuesKeyValueInSQL(False) & ")")
 
                     Case eMasterData.Qualitaet
                         UseCaseSql.Append("tblDaten.ID_Qualitaet IN (" & SelectedValuesKeyValueInSQL(False) & ")")
                     Case eMasterData.Quartiertyp
                         UseCaseSql.Append("tblDaten.ID_Quartiertyp IN (" & SelectedValuesKeyValueInSQL(False) & ")")
-                    Case eMasterData.Lebensphase
+                    Case eMasterData.Stadium
                         UseCaseSql.Append("tblDaten.ID_Alter IN (" & SelectedValuesKeyValueInSQL(False) & ")")
 
                     ' These two conditions test tblArten columns instead of tblDaten, unlike
@@ -518,7 +518,7 @@ Partial Public Class ctlMasterData
 
                         UseCaseSql.Append("tblArten.ID_Gruppe IN (" & SelectedValuesKeyValueInSQL(False) & ")")
 
-                    Case eMasterData.Speziellegruppe
+                    Case eMasterData.SpezielleArtengruppe
 
                         UseCaseSql.Append("tblArten.ID_Art IN (SELECT tblArtengruppenMapping.ID_Art FROM tblArtengruppenMapping WHERE ID_SpezielleGruppe IN (" & SelectedValuesKeyValueInSQL(False) & "))")
 
@@ -530,7 +530,7 @@ Partial Public Class ctlMasterData
                 ' LastContextMenuColIndex counts visible columns only. The filter matches that
                 ' column against the value of the cell that was right-clicked.
                 sSQL = GridGroupingEx.TableDescriptor.VisibleColumns(GridGroupingEx.LastContextMenuColIndex).Name
-                GridGroupingEx.TableDescriptor.RecordFilters.Add(sSQL, FilterCompareOperator.Match, GridGroupingEx.LastContextMenuValue)
+                GridGroupingEx.TableDescriptor.RecordFilters.Add(sSQL, FilterCompareOperator.[Like], GridGroupingEx.LastContextMenuValue)
 
             Case 10006
                 ShowArtensteckbrief_SelectedArt()
@@ -540,7 +540,7 @@ Partial Public Class ctlMasterData
 
             Case 10019
 
-                If Not [Type]() = eMasterData.Speziellegruppe Then Exit Sub
+                If Not [Type]() = eMasterData.SpezielleArtengruppe Then Exit Sub
                 If Not GridGroupingEx.Table.SelectedRecords.Count = 1 Then Exit Sub
                 If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(GridGroupingEx.Table.SelectedRecords(0).Record(GridGroupingEx.Column_DataBaseFieldName("ID_SpezielleGruppe"))) Then Exit Sub
 
@@ -548,17 +548,17 @@ Partial Public Class ctlMasterData
                 ' then the grid is refreshed.
                 i = CInt(GridGroupingEx.Table.SelectedRecords(0).Record(GridGroupingEx.Column_DataBaseFieldName("ID_SpezielleGruppe")))
 
-                SetType(eMasterData.Einzelart, i, "", True)
+                SetType(eMasterData.SpezielleArtengruppe_Arten, i, "", True)
                 RefreshGrid(True, False)
 
             Case 10021
-                If Not [Type]() = eMasterData.Einzelart Then Exit Sub
+                If Not [Type]() = eMasterData.SpezielleArtengruppe_Arten Then Exit Sub
                 ' Adding species works only inside the single-species view of a group.
                 ' Removing species also needs at least one selected row.
                 ArtenGruppeAddArten()
 
             Case 10022
-                If Not [Type]() = eMasterData.Einzelart Then Exit Sub
+                If Not [Type]() = eMasterData.SpezielleArtengruppe_Arten Then Exit Sub
                 If Not GridGroupingEx.Table.SelectedRecords.Count > 0 Then Exit Sub
                 ArtenGruppeRemoveArten()
 

@@ -84,7 +84,7 @@ Partial Class ctlMasterData
         Me.GridGroupingEx.ColumnMinWidth = 100
         Me.GridGroupingEx.Dock = System.Windows.Forms.DockStyle.Fill
         Me.GridGroupingEx.ExcludeColumns = CType(resources.GetObject("GridGroupingEx.ExcludeColumns"), System.Collections.Generic.List(Of String))
-        Me.GridGroupingEx.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.Excel_Like
+        Me.GridGroupingEx.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.DropDown
         Me.GridGroupingEx.HeaderTextColor = System.Drawing.Color.Black
         Me.GridGroupingEx.InternContextmenuOnHeaders_Enabled = False
         Me.GridGroupingEx.InternContextmenuOnHeaders_ShowColumnSchema = False
@@ -105,8 +105,8 @@ Partial Class ctlMasterData
         Me.GridGroupingEx.IsUseGridLines = False
         Me.GridGroupingEx.IsUseInternColumnRemove = False
         Me.GridGroupingEx.IsUseInternColumnSelection = False
-        Me.GridGroupingEx.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.Font11
-        Me.GridGroupingEx.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.MittelGroß
+        Me.GridGroupingEx.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.[Default]
+        Me.GridGroupingEx.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.Medium
         Me.GridGroupingEx.Location = New System.Drawing.Point(0, 0)
         Me.GridGroupingEx.MaxRowsFilterBar = 50000
         Me.GridGroupingEx.MultiSelect = True
@@ -115,7 +115,7 @@ Partial Class ctlMasterData
         Me.GridGroupingEx.RegistryType = ""
         Me.GridGroupingEx.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(221, Byte), Integer), CType(CType(252, Byte), Integer))
         Me.GridGroupingEx.SelectionTextColor = System.Drawing.Color.Black
-        Me.GridGroupingEx.ShowCurrentCellBorderBehavior = Syncfusion.Windows.Forms.Grid.GridShowCurrentCellBorder.DottedBorder
+        Me.GridGroupingEx.ShowCurrentCellBorderBehavior = Syncfusion.Windows.Forms.Grid.GridShowCurrentCellBorder.WhenGridActive
         Me.GridGroupingEx.Size = New System.Drawing.Size(903, 396)
         Me.GridGroupingEx.StandardColumns = CType(resources.GetObject("GridGroupingEx.StandardColumns"), System.Collections.Generic.List(Of String))
         Me.GridGroupingEx.TabIndex = 0
@@ -146,7 +146,7 @@ Partial Class ctlMasterData
         Me.SimpleFilterBar.BackColor = System.Drawing.SystemColors.Control
         Me.SimpleFilterBar.BackgroundColor = System.Drawing.SystemColors.Control
         Me.SimpleFilterBar.BindingSourceAdditionalFilter = ""
-        Me.SimpleFilterBar.DBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.MSSQLSERVER
+        Me.SimpleFilterBar.DBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
         Me.SimpleFilterBar.ExcludeColumns = CType(resources.GetObject("SimpleFilterBar.ExcludeColumns"), System.Collections.Generic.List(Of String))
         Me.SimpleFilterBar.FieldCaptions = CType(resources.GetObject("SimpleFilterBar.FieldCaptions"), System.Collections.Generic.Dictionary(Of String, String))
         Me.SimpleFilterBar.FilterText = ""
@@ -166,7 +166,7 @@ Partial Class ctlMasterData
         Me.SimpleFilterBar.ShowFieldSelector = True
         Me.SimpleFilterBar.Size = New System.Drawing.Size(412, 95)
         Me.SimpleFilterBar.TabIndex = 1
-        Me.SimpleFilterBar.WildCardModus = NORNERIO.Standard.Controls.SimpleFilterBar.eWildCardModus.StartWithPercent
+        Me.SimpleFilterBar.WildCardModus = NORNERIO.Standard.Controls.SimpleFilterBar.eWildCardModus.Hinten
         '
         'FilterBar
         '
@@ -175,7 +175,7 @@ Partial Class ctlMasterData
         Me.FilterBar.ContextMenuHeader = Nothing
         Me.FilterBar.Dock = System.Windows.Forms.DockStyle.Fill
         Me.FilterBar.FilterText = "WHERE"
-        Me.FilterBar.FontSize = NORNERIO.Standard.Controls.FilterBar.eFontSize.Mittel
+        Me.FilterBar.FontSize = NORNERIO.Standard.Controls.FilterBar.eFontSize.Medium
         Me.FilterBar.HeaderDescription = "Description"
         Me.FilterBar.HeaderIcon = CType(resources.GetObject("FilterBar.HeaderIcon"), System.Drawing.Image)
         Me.FilterBar.HeaderTitle = "KryptonHeader1"
@@ -218,7 +218,7 @@ Partial Class ctlMasterData
         '
         Me.Arten_Tree.Application = Nothing
         Me.Arten_Tree.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.Arten_Tree.Init_Root_Kategorie = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eKategorie.NichtDefiniert
+        Me.Arten_Tree.Init_Root_Kategorie = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eKategorie.Unbekannt
         Me.Arten_Tree.Location = New System.Drawing.Point(0, 0)
         Me.Arten_Tree.Name = "Arten_Tree"
         Me.Arten_Tree.Size = New System.Drawing.Size(903, 543)

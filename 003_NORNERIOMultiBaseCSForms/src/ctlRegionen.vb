@@ -11,7 +11,7 @@ Public Class ctlRegionen
 
 #Region "Private Propertys"
     Private _App As clsApplication = Nothing
-    Private _ListSearch As frmListSearch = Nothing
+    Private _ListSearch As NORNERIO.Standard.Components.Forms.DevEx.frmListSearch = Nothing
     Private _GUID_Region_Last_Edited As String = ""
     Private _TreeInit As Boolean = False
 
@@ -32,20 +32,20 @@ Public Class ctlRegionen
 #End Region
 
 #Region "Propertys"
-    Private ReadOnly Property ListSearch As frmListSearch
+    Private ReadOnly Property ListSearch As NORNERIO.Standard.Components.Forms.DevEx.frmListSearch
         Get
             Try
                 ' The search form is built once and cached. ResetListSearch disposes it and
                 ' refreshes the Regionen dataset, so the next access rebuilds it with current
                 ' data.
                 If _ListSearch Is Nothing Then
-                    _ListSearch = New frmListSearch("", "")
+                    _ListSearch = New NORNERIO.Standard.Components.Forms.DevEx.frmListSearch("", "")
                     With _ListSearch
                         _App.NetObjects.Functions.SetStyle_ListSearch(_ListSearch, _App)
                         .SelectionBackColor = _App.System.SelectionColor
                         .ListItemSize = _App.Optionen.ViewSettings.ListItemSize
                         .ListItemFont = _App.Optionen.ViewSettings.ListItemFont
-                        .Datatable = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Regionen, False, 0, clsEnums.eAddInType.None, "", "")
+                        .Datatable = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Region, False, 0, clsEnums.eAddInType.Unbekannt, "", "")
                         .FilterComboField = "Regiontyp"
                         .FilterFieldCaption = "Regiontyp"
                         .IndexColumn = "GUID_Region"
@@ -364,7 +364,7 @@ Public Class ctlRegionen
     Private Sub ResetListSearch()
         _ListSearch?.Dispose()
         _ListSearch = Nothing
-        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Regionen)
+        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Region)
     End Sub
     Private Sub Regionen_Tree_EditRegion(GUID_Region As String) Handles Regionen_Tree.EditRegion
         EditRegionIntern(GUID_Region)

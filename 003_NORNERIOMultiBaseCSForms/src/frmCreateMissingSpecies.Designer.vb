@@ -67,12 +67,12 @@ Partial Class frmCreateMissingSpecies
         Me.txtUserTelefon.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtUserTelefon.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtUserTelefon.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtUserTelefon.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Empty
+        Me.txtUserTelefon.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtUserTelefon.ButtonImageUser = Nothing
         Me.txtUserTelefon.ButtonTabStop = False
         Me.txtUserTelefon.ButtonToolTip = ""
         Me.txtUserTelefon.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtUserTelefon.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckValues
+        Me.txtUserTelefon.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtUserTelefon.ContextMenuInt = Nothing
         Me.txtUserTelefon.DisplayMember = ""
         Me.txtUserTelefon.DisplayText = ""
@@ -115,7 +115,7 @@ Partial Class frmCreateMissingSpecies
         Me.txtUserTelefon.TextColor = System.Drawing.Color.Black
         Me.txtUserTelefon.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtUserTelefon.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtUserTelefon.Type = NORNERIO.Standard.Controls.Eingabe.eType.Normal
+        Me.txtUserTelefon.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtUserTelefon.Value = ""
         Me.txtUserTelefon.ValueMember = ""
         '
@@ -127,12 +127,12 @@ Partial Class frmCreateMissingSpecies
         Me.txtUserEMail.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtUserEMail.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtUserEMail.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtUserEMail.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Empty
+        Me.txtUserEMail.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtUserEMail.ButtonImageUser = Nothing
         Me.txtUserEMail.ButtonTabStop = False
         Me.txtUserEMail.ButtonToolTip = ""
         Me.txtUserEMail.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtUserEMail.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckValues
+        Me.txtUserEMail.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtUserEMail.ContextMenuInt = Nothing
         Me.txtUserEMail.DisplayMember = ""
         Me.txtUserEMail.DisplayText = ""
@@ -175,7 +175,7 @@ Partial Class frmCreateMissingSpecies
         Me.txtUserEMail.TextColor = System.Drawing.Color.Black
         Me.txtUserEMail.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtUserEMail.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtUserEMail.Type = NORNERIO.Standard.Controls.Eingabe.eType.Normal
+        Me.txtUserEMail.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtUserEMail.Value = ""
         Me.txtUserEMail.ValueMember = ""
         '
@@ -187,12 +187,12 @@ Partial Class frmCreateMissingSpecies
         Me.txtUserName.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtUserName.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtUserName.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtUserName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Empty
+        Me.txtUserName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtUserName.ButtonImageUser = Nothing
         Me.txtUserName.ButtonTabStop = False
         Me.txtUserName.ButtonToolTip = ""
         Me.txtUserName.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtUserName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckValues
+        Me.txtUserName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtUserName.ContextMenuInt = Nothing
         Me.txtUserName.DisplayMember = ""
         Me.txtUserName.DisplayText = ""
@@ -235,7 +235,7 @@ Partial Class frmCreateMissingSpecies
         Me.txtUserName.TextColor = System.Drawing.Color.Black
         Me.txtUserName.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtUserName.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtUserName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Normal
+        Me.txtUserName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtUserName.Value = ""
         Me.txtUserName.ValueMember = ""
         '
@@ -247,12 +247,12 @@ Partial Class frmCreateMissingSpecies
         Me.txtBemerkungen.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBemerkungen.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBemerkungen.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBemerkungen.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Empty
+        Me.txtBemerkungen.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtBemerkungen.ButtonImageUser = Nothing
         Me.txtBemerkungen.ButtonTabStop = False
         Me.txtBemerkungen.ButtonToolTip = ""
         Me.txtBemerkungen.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBemerkungen.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckValues
+        Me.txtBemerkungen.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtBemerkungen.ContextMenuInt = Nothing
         Me.txtBemerkungen.DisplayMember = ""
         Me.txtBemerkungen.DisplayText = ""
@@ -295,7 +295,7 @@ Partial Class frmCreateMissingSpecies
         Me.txtBemerkungen.TextColor = System.Drawing.Color.Black
         Me.txtBemerkungen.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBemerkungen.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtBemerkungen.Type = NORNERIO.Standard.Controls.Eingabe.eType.Normal
+        Me.txtBemerkungen.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBemerkungen.Value = ""
         Me.txtBemerkungen.ValueMember = ""
         '
@@ -307,12 +307,12 @@ Partial Class frmCreateMissingSpecies
         Me.txtGruppe.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtGruppe.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtGruppe.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtGruppe.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Empty
+        Me.txtGruppe.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtGruppe.ButtonImageUser = Nothing
         Me.txtGruppe.ButtonTabStop = False
         Me.txtGruppe.ButtonToolTip = ""
         Me.txtGruppe.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtGruppe.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckValues
+        Me.txtGruppe.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtGruppe.ContextMenuInt = Nothing
         Me.txtGruppe.DisplayMember = ""
         Me.txtGruppe.DisplayText = ""
@@ -355,7 +355,7 @@ Partial Class frmCreateMissingSpecies
         Me.txtGruppe.TextColor = System.Drawing.Color.Black
         Me.txtGruppe.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtGruppe.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtGruppe.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBoxList
+        Me.txtGruppe.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.txtGruppe.Value = ""
         Me.txtGruppe.ValueMember = ""
         '
@@ -367,12 +367,12 @@ Partial Class frmCreateMissingSpecies
         Me.txtKategorie.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtKategorie.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtKategorie.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtKategorie.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Empty
+        Me.txtKategorie.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtKategorie.ButtonImageUser = Nothing
         Me.txtKategorie.ButtonTabStop = False
         Me.txtKategorie.ButtonToolTip = ""
         Me.txtKategorie.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtKategorie.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckValues
+        Me.txtKategorie.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtKategorie.ContextMenuInt = Nothing
         Me.txtKategorie.DisplayMember = ""
         Me.txtKategorie.DisplayText = ""
@@ -415,7 +415,7 @@ Partial Class frmCreateMissingSpecies
         Me.txtKategorie.TextColor = System.Drawing.Color.Black
         Me.txtKategorie.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtKategorie.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtKategorie.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBoxList
+        Me.txtKategorie.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.txtKategorie.Value = ""
         Me.txtKategorie.ValueMember = ""
         '
@@ -427,12 +427,12 @@ Partial Class frmCreateMissingSpecies
         Me.txtArtWissenschaftlich.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtArtWissenschaftlich.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtArtWissenschaftlich.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtArtWissenschaftlich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Empty
+        Me.txtArtWissenschaftlich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtArtWissenschaftlich.ButtonImageUser = Nothing
         Me.txtArtWissenschaftlich.ButtonTabStop = False
         Me.txtArtWissenschaftlich.ButtonToolTip = ""
         Me.txtArtWissenschaftlich.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtArtWissenschaftlich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckValues
+        Me.txtArtWissenschaftlich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtArtWissenschaftlich.ContextMenuInt = Nothing
         Me.txtArtWissenschaftlich.DisplayMember = ""
         Me.txtArtWissenschaftlich.DisplayText = ""
@@ -475,7 +475,7 @@ Partial Class frmCreateMissingSpecies
         Me.txtArtWissenschaftlich.TextColor = System.Drawing.Color.Black
         Me.txtArtWissenschaftlich.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtArtWissenschaftlich.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtArtWissenschaftlich.Type = NORNERIO.Standard.Controls.Eingabe.eType.Normal
+        Me.txtArtWissenschaftlich.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtArtWissenschaftlich.Value = ""
         Me.txtArtWissenschaftlich.ValueMember = ""
         '
@@ -487,12 +487,12 @@ Partial Class frmCreateMissingSpecies
         Me.txtAutor.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAutor.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAutor.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAutor.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Empty
+        Me.txtAutor.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAutor.ButtonImageUser = Nothing
         Me.txtAutor.ButtonTabStop = False
         Me.txtAutor.ButtonToolTip = ""
         Me.txtAutor.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAutor.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckValues
+        Me.txtAutor.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtAutor.ContextMenuInt = Nothing
         Me.txtAutor.DisplayMember = ""
         Me.txtAutor.DisplayText = ""
@@ -535,7 +535,7 @@ Partial Class frmCreateMissingSpecies
         Me.txtAutor.TextColor = System.Drawing.Color.Black
         Me.txtAutor.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAutor.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAutor.Type = NORNERIO.Standard.Controls.Eingabe.eType.Normal
+        Me.txtAutor.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAutor.Value = ""
         Me.txtAutor.ValueMember = ""
         '
@@ -547,12 +547,12 @@ Partial Class frmCreateMissingSpecies
         Me.txtArtDeutsch.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtArtDeutsch.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtArtDeutsch.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtArtDeutsch.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Empty
+        Me.txtArtDeutsch.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtArtDeutsch.ButtonImageUser = Nothing
         Me.txtArtDeutsch.ButtonTabStop = False
         Me.txtArtDeutsch.ButtonToolTip = ""
         Me.txtArtDeutsch.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtArtDeutsch.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckValues
+        Me.txtArtDeutsch.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtArtDeutsch.ContextMenuInt = Nothing
         Me.txtArtDeutsch.DisplayMember = ""
         Me.txtArtDeutsch.DisplayText = ""
@@ -595,7 +595,7 @@ Partial Class frmCreateMissingSpecies
         Me.txtArtDeutsch.TextColor = System.Drawing.Color.Black
         Me.txtArtDeutsch.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtArtDeutsch.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtArtDeutsch.Type = NORNERIO.Standard.Controls.Eingabe.eType.Normal
+        Me.txtArtDeutsch.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtArtDeutsch.Value = ""
         Me.txtArtDeutsch.ValueMember = ""
         '

@@ -32,7 +32,7 @@ Public Class frmCreateMissingSpecies
 			For i As Integer = 1 To 7
 				.AddItem(i,
 						 _App.NetObjects.MemoryData.
-						 GetValue(clsMemoryData.eMemoryDataType.Kategorie, i, clsEnums.eSprache.Deutsch), "", Nothing)
+						 GetValue(clsMemoryData.eMemoryDataType.Kategorien, i, clsEnums.eSprache.German), "", Nothing)
 			Next
 			.Value = 0
 			.Refresh()
@@ -73,12 +73,12 @@ Public Class frmCreateMissingSpecies
 			With txtGruppe
 				.Clear()
 				.SetDataSource(_App.NetObjects.ComboBoxDatasets.
-							   StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Artengruppen, True,
+							   StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Artengruppe, True,
 											KategorieID),
 							   _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.
-																			eComboDatasetTyp.Artengruppen),
+																			eComboDatasetTyp.Artengruppe),
 							   _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.
-																			  eComboDatasetTyp.Artengruppen))
+																			  eComboDatasetTyp.Artengruppe))
 				' Any change of category resets the group to zero.
 				.Value = 0
 				.IsReadOnly = False

@@ -51,11 +51,11 @@ Partial Class frmEditAtlas
         Me.txtBemerkung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBemerkung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBemerkung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.none
+        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtBemerkung.ButtonTabStop = False
         Me.txtBemerkung.ButtonToolTip = ""
         Me.txtBemerkung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ByBestFitValue
+        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
         Me.txtBemerkung.ContextMenuInt = Nothing
         Me.txtBemerkung.DisplayMember = ""
         Me.txtBemerkung.DisplayText = ""
@@ -92,7 +92,7 @@ Partial Class frmEditAtlas
         Me.txtBemerkung.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtBemerkung.TextColor = System.Drawing.Color.Black
         Me.txtBemerkung.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.text
+        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBemerkung.Value = ""
         Me.txtBemerkung.ValueMember = ""
         '
@@ -112,11 +112,11 @@ Partial Class frmEditAtlas
         Me.txtAtlas.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAtlas.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAtlas.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAtlas.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.none
+        Me.txtAtlas.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAtlas.ButtonTabStop = False
         Me.txtAtlas.ButtonToolTip = ""
         Me.txtAtlas.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAtlas.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ByBestFitValue
+        Me.txtAtlas.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
         Me.txtAtlas.ContextMenuInt = Nothing
         Me.txtAtlas.DisplayMember = ""
         Me.txtAtlas.DisplayText = ""
@@ -153,7 +153,7 @@ Partial Class frmEditAtlas
         Me.txtAtlas.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtAtlas.TextColor = System.Drawing.Color.Black
         Me.txtAtlas.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAtlas.Type = NORNERIO.Standard.Controls.Eingabe.eType.text
+        Me.txtAtlas.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAtlas.Value = ""
         Me.txtAtlas.ValueMember = ""
         '
@@ -163,11 +163,11 @@ Partial Class frmEditAtlas
         Me.txtGUIDAtlas.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtGUIDAtlas.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtGUIDAtlas.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtGUIDAtlas.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.none
+        Me.txtGUIDAtlas.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtGUIDAtlas.ButtonTabStop = False
         Me.txtGUIDAtlas.ButtonToolTip = ""
         Me.txtGUIDAtlas.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtGUIDAtlas.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ByBestFitValue
+        Me.txtGUIDAtlas.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
         Me.txtGUIDAtlas.ContextMenuInt = Nothing
         Me.txtGUIDAtlas.DisplayMember = ""
         Me.txtGUIDAtlas.DisplayText = ""
@@ -204,7 +204,7 @@ Partial Class frmEditAtlas
         Me.txtGUIDAtlas.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtGUIDAtlas.TextColor = System.Drawing.Color.Black
         Me.txtGUIDAtlas.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtGUIDAtlas.Type = NORNERIO.Standard.Controls.Eingabe.eType.text
+        Me.txtGUIDAtlas.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtGUIDAtlas.Value = ""
         Me.txtGUIDAtlas.ValueMember = ""
         '
@@ -216,11 +216,11 @@ Partial Class frmEditAtlas
         Me.txtZeitraum.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtZeitraum.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtZeitraum.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtZeitraum.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.none
+        Me.txtZeitraum.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtZeitraum.ButtonTabStop = False
         Me.txtZeitraum.ButtonToolTip = ""
         Me.txtZeitraum.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtZeitraum.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ByBestFitValue
+        Me.txtZeitraum.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
         Me.txtZeitraum.ContextMenuInt = Nothing
         Me.txtZeitraum.DisplayMember = ""
         Me.txtZeitraum.DisplayText = ""
@@ -257,7 +257,7 @@ Partial Class frmEditAtlas
         Me.txtZeitraum.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtZeitraum.TextColor = System.Drawing.Color.Black
         Me.txtZeitraum.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtZeitraum.Type = NORNERIO.Standard.Controls.Eingabe.eType.text
+        Me.txtZeitraum.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtZeitraum.Value = ""
         Me.txtZeitraum.ValueMember = ""
         '
@@ -269,11 +269,11 @@ Partial Class frmEditAtlas
         Me.txtHerausgeber.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtHerausgeber.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtHerausgeber.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtHerausgeber.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.none
+        Me.txtHerausgeber.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtHerausgeber.ButtonTabStop = False
         Me.txtHerausgeber.ButtonToolTip = ""
         Me.txtHerausgeber.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtHerausgeber.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ByBestFitValue
+        Me.txtHerausgeber.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
         Me.txtHerausgeber.ContextMenuInt = Nothing
         Me.txtHerausgeber.DisplayMember = ""
         Me.txtHerausgeber.DisplayText = ""
@@ -310,7 +310,7 @@ Partial Class frmEditAtlas
         Me.txtHerausgeber.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtHerausgeber.TextColor = System.Drawing.Color.Black
         Me.txtHerausgeber.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtHerausgeber.Type = NORNERIO.Standard.Controls.Eingabe.eType.text
+        Me.txtHerausgeber.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtHerausgeber.Value = ""
         Me.txtHerausgeber.ValueMember = ""
         '
@@ -322,11 +322,11 @@ Partial Class frmEditAtlas
         Me.txtISBN.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtISBN.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtISBN.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtISBN.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.none
+        Me.txtISBN.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtISBN.ButtonTabStop = False
         Me.txtISBN.ButtonToolTip = ""
         Me.txtISBN.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtISBN.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ByBestFitValue
+        Me.txtISBN.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
         Me.txtISBN.ContextMenuInt = Nothing
         Me.txtISBN.DisplayMember = ""
         Me.txtISBN.DisplayText = ""
@@ -363,7 +363,7 @@ Partial Class frmEditAtlas
         Me.txtISBN.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtISBN.TextColor = System.Drawing.Color.Black
         Me.txtISBN.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtISBN.Type = NORNERIO.Standard.Controls.Eingabe.eType.text
+        Me.txtISBN.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtISBN.Value = ""
         Me.txtISBN.ValueMember = ""
         '
@@ -375,11 +375,11 @@ Partial Class frmEditAtlas
         Me.txtErscheinungsjahr.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtErscheinungsjahr.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtErscheinungsjahr.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtErscheinungsjahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.none
+        Me.txtErscheinungsjahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtErscheinungsjahr.ButtonTabStop = False
         Me.txtErscheinungsjahr.ButtonToolTip = ""
         Me.txtErscheinungsjahr.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtErscheinungsjahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ByBestFitValue
+        Me.txtErscheinungsjahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
         Me.txtErscheinungsjahr.ContextMenuInt = Nothing
         Me.txtErscheinungsjahr.DisplayMember = ""
         Me.txtErscheinungsjahr.DisplayText = ""
@@ -416,7 +416,7 @@ Partial Class frmEditAtlas
         Me.txtErscheinungsjahr.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtErscheinungsjahr.TextColor = System.Drawing.Color.Black
         Me.txtErscheinungsjahr.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtErscheinungsjahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.text
+        Me.txtErscheinungsjahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtErscheinungsjahr.Value = ""
         Me.txtErscheinungsjahr.ValueMember = ""
         '
@@ -428,11 +428,11 @@ Partial Class frmEditAtlas
         Me.txtAutor.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAutor.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAutor.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAutor.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.none
+        Me.txtAutor.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAutor.ButtonTabStop = False
         Me.txtAutor.ButtonToolTip = ""
         Me.txtAutor.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAutor.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ByBestFitValue
+        Me.txtAutor.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
         Me.txtAutor.ContextMenuInt = Nothing
         Me.txtAutor.DisplayMember = ""
         Me.txtAutor.DisplayText = ""
@@ -469,7 +469,7 @@ Partial Class frmEditAtlas
         Me.txtAutor.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtAutor.TextColor = System.Drawing.Color.Black
         Me.txtAutor.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAutor.Type = NORNERIO.Standard.Controls.Eingabe.eType.text
+        Me.txtAutor.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAutor.Value = ""
         Me.txtAutor.ValueMember = ""
         '
@@ -481,11 +481,11 @@ Partial Class frmEditAtlas
         Me.txtMethodik.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtMethodik.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtMethodik.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtMethodik.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.none
+        Me.txtMethodik.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtMethodik.ButtonTabStop = False
         Me.txtMethodik.ButtonToolTip = ""
         Me.txtMethodik.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtMethodik.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ByBestFitValue
+        Me.txtMethodik.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
         Me.txtMethodik.ContextMenuInt = Nothing
         Me.txtMethodik.DisplayMember = ""
         Me.txtMethodik.DisplayText = ""
@@ -522,7 +522,7 @@ Partial Class frmEditAtlas
         Me.txtMethodik.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtMethodik.TextColor = System.Drawing.Color.Black
         Me.txtMethodik.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtMethodik.Type = NORNERIO.Standard.Controls.Eingabe.eType.text
+        Me.txtMethodik.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtMethodik.Value = ""
         Me.txtMethodik.ValueMember = ""
         '
@@ -620,7 +620,7 @@ Partial Class frmEditAtlas
         Me.txtSynchronisation.TextActiveBackColor = System.Drawing.Color.White
         Me.txtSynchronisation.TextBackColor = System.Drawing.Color.White
         Me.txtSynchronisation.Ticks = 0
-        Me.txtSynchronisation.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.listbased
+        Me.txtSynchronisation.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtSynchronisation.Value = ""
         Me.txtSynchronisation.VisibleColumns = CType(resources.GetObject("txtSynchronisation.VisibleColumns"), System.Collections.Generic.List(Of String))
         '

@@ -45,7 +45,7 @@ Public Class frmEditAtlas
 
         'FilterTextBox initialisieren
         With Me.txtSynchronisation
-            .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.listbased
+            .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
             .OwnerForm = Me.ParentForm
             .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Atlas), _
                                 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Atlas), _
@@ -133,15 +133,15 @@ Public Class frmEditAtlas
 
             ' Only a user of the owning organisation is offered to switch the official state off;
             ' others just see the owner's name.
-            If _App.User.HasRights(clsEnums.eUserRights.Info_OffizielleEinträge_ändern, , ErrorString) Then
+            If _App.User.HasRights(clsEnums.eUserRights.eEditOffiziellStatus, , ErrorString) Then
 
                 If _App.UserRights.ID_Owner = _Atlas.ID_Owner Then
-                    Me.cmdOffiziell.ToolTipTitle = "Offizielles Element (" & _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Owner, _Atlas.ID_Owner, clsEnums.eSprache.D) & "), hier klicken um den Status auszuschalten"
+                    Me.cmdOffiziell.ToolTipTitle = "Offizielles Element (" & _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Owner, _Atlas.ID_Owner, clsEnums.eSprache.German) & "), hier klicken um den Status auszuschalten"
                 Else
-                    Me.cmdOffiziell.ToolTipTitle = "Offizielles Element (" & _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Owner, _Atlas.ID_Owner, clsEnums.eSprache.D) & ")"
+                    Me.cmdOffiziell.ToolTipTitle = "Offizielles Element (" & _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Owner, _Atlas.ID_Owner, clsEnums.eSprache.German) & ")"
                 End If
             Else
-                Me.cmdOffiziell.ToolTipTitle = "Offizielles Element (" & _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Owner, _Atlas.ID_Owner, clsEnums.eSprache.D) & ")"
+                Me.cmdOffiziell.ToolTipTitle = "Offizielles Element (" & _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Owner, _Atlas.ID_Owner, clsEnums.eSprache.German) & ")"
             End If
         Else
             'Kein Offizielles Element
@@ -152,7 +152,7 @@ Public Class frmEditAtlas
             ' Marking as official needs both an owner on the user's side and the right to change
             ' official entries.
             If _App.UserRights.ID_Owner > 0 And _
-                _App.User.HasRights(clsEnums.eUserRights.Info_OffizielleEinträge_ändern, , ErrorString) Then
+                _App.User.HasRights(clsEnums.eUserRights.eEditOffiziellStatus, , ErrorString) Then
                 Me.cmdOffiziell.ToolTipTitle = "Kein Offizielles Element, hier klicken um den Status einzuschalten"
                 Me.cmdOffiziell.Visible = True
             End If
@@ -271,7 +271,7 @@ Public Class frmEditAtlas
         End If
 
         If _App.UserRights.ID_Owner > 0 And _
-            _App.User.HasRights(clsEnums.eUserRights.Info_OffizielleEinträge_ändern) Then
+            _App.User.HasRights(clsEnums.eUserRights.eEditOffiziellStatus) Then
             If _Atlas.ID_Owner = 0 Then
                 'auf offiziell schalten
 

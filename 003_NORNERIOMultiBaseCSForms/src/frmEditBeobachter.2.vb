@@ -56,22 +56,22 @@ Partial Public Class frmEditBeobachter
             Dim asInteger As Integer = CType(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "DisplayMode", 1), Integer)
 
             Select Case Me.ID_Personentyp
-                Case BaseClasses.clsEnums.ePersonentyp.Beobachter
+                Case BaseClasses.clsEnums.ePersonentyp.KeineAuswahl
                     Return eDisplayMode.Details
-                Case BaseClasses.clsEnums.ePersonentyp.AB
+                Case BaseClasses.clsEnums.ePersonentyp.BatBase_Beringer
                     Return eDisplayMode.Details
-                Case BaseClasses.clsEnums.ePersonentyp.EWF
+                Case BaseClasses.clsEnums.ePersonentyp.BirdBase_EWFBeringerGruppe
                     ' The setter stores CInt of the enum, so BirdBase_Gruppenzuordnung and
                     ' BirdBase_Lizenzen must keep the values 4 and 2 for a saved mode to be read
                     ' back.
                     If asInteger = 4 Then Return eDisplayMode.BirdBase_Gruppenzuordnung
                     If asInteger = 2 Then Return eDisplayMode.BirdBase_Lizenzen
                     Return eDisplayMode.Details
-                Case BaseClasses.clsEnums.ePersonentyp.Einsender
+                Case BaseClasses.clsEnums.ePersonentyp.BirdBase_BeringerGruppe
                     Return eDisplayMode.BirdBase_Gruppenmitglieder
-                Case BaseClasses.clsEnums.ePersonentyp.Gruppe
+                Case BaseClasses.clsEnums.ePersonentyp.BirdBase_BeringerGruppe
                     Return eDisplayMode.BirdBase_Gruppenmitglieder
-                Case BaseClasses.clsEnums.ePersonentyp.Roleplayer
+                Case BaseClasses.clsEnums.ePersonentyp.Behoerde
                     Return eDisplayMode.Details
             End Select
             ' A person type not listed above returns the default value of eDisplayMode.

@@ -26,10 +26,10 @@ Partial Public Class frmEditBeobachter
             cmdLockStatus.Visible = True
             ' The toggle hint needs both the global AllowLockItems setting and the per-user
             ' BeobAllowLockStatus right.
-            If _App.UserRights.AllowLockItems AndAlso _App.User.HasRights(clsEnums.eUserRights.BeobAllowLockStatus, "", "", "") = True Then cmdLockStatus.ToolTipTitle = "Änderungsschutz aktiv, hier klicken um den Änderungsschutz auszuschalten" Else cmdLockStatus.ToolTipTitle = "Änderungsschutz aktiv"
+            If _App.UserRights.AllowLockItems AndAlso _App.User.HasRights(clsEnums.eUserRights.eEditLockStatus, "", "", "") = True Then cmdLockStatus.ToolTipTitle = "Änderungsschutz aktiv, hier klicken um den Änderungsschutz auszuschalten" Else cmdLockStatus.ToolTipTitle = "Änderungsschutz aktiv"
         Else
             cmdLockStatus.Checked = ComponentFactory.Krypton.Toolkit.ButtonCheckState.Unchecked
-            If _App.UserRights.AllowLockItems AndAlso _App.User.HasRights(clsEnums.eUserRights.BeobAllowLockStatus, "", "", "") = True Then
+            If _App.UserRights.AllowLockItems AndAlso _App.User.HasRights(clsEnums.eUserRights.eEditLockStatus, "", "", "") = True Then
                 cmdLockStatus.ToolTipTitle = "Änderungsschutz nicht aktiv, hier klicken um den Änderungsschutz einzuschalten"
                 cmdLockStatus.Visible = True
             End If
@@ -46,23 +46,23 @@ Partial Public Class frmEditBeobachter
                 cmdOffiziell.ToolTipTitle = "Beobachter aus öffentlichem Verzeichnis"
             Else
                 cmdOffiziell.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.MultiBase_16x16_message)
-                If _App.User.HasRights(clsEnums.eUserRights.BeobAllowOwnerFlag, "", "", "") = True Then
+                If _App.User.HasRights(clsEnums.eUserRights.eEditOffiziellStatus, "", "", "") = True Then
                     ' Only a user whose own owner ID matches the record's owner is told they can
                     ' switch the status off. Other users with the right just see the owner name.
                     If _App.UserRights.ID_Owner = _Beobachter.ID_Owner Then
-                        cmdOffiziell.ToolTipTitle = "Offizielles Element (" & _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Owner, _Beobachter.ID_Owner, clsEnums.eSprache.Deutsch) & "), hier klicken um den Status auszuschalten"
+                        cmdOffiziell.ToolTipTitle = "Offizielles Element (" & _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Owner, _Beobachter.ID_Owner, clsEnums.eSprache.German) & "), hier klicken um den Status auszuschalten"
                     Else
-                        cmdOffiziell.ToolTipTitle = "Offizielles Element (" & _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Owner, _Beobachter.ID_Owner, clsEnums.eSprache.Deutsch) & ")"
+                        cmdOffiziell.ToolTipTitle = "Offizielles Element (" & _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Owner, _Beobachter.ID_Owner, clsEnums.eSprache.German) & ")"
                     End If
                 Else
-                    cmdOffiziell.ToolTipTitle = "Offizielles Element (" & _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Owner, _Beobachter.ID_Owner, clsEnums.eSprache.Deutsch) & ")"
+                    cmdOffiziell.ToolTipTitle = "Offizielles Element (" & _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Owner, _Beobachter.ID_Owner, clsEnums.eSprache.German) & ")"
                 End If
             End If
         Else
             cmdOffiziell.Checked = ComponentFactory.Krypton.Toolkit.ButtonCheckState.Unchecked
             ' An unowned record offers the toggle only to a user who has an owner (ID greater than
             ' 0) and the BeobAllowOwnerFlag right.
-            If _App.UserRights.ID_Owner > 0 AndAlso _App.User.HasRights(clsEnums.eUserRights.BeobAllowOwnerFlag, "", "", "") = True Then
+            If _App.UserRights.ID_Owner > 0 AndAlso _App.User.HasRights(clsEnums.eUserRights.eEditOffiziellStatus, "", "", "") = True Then
                 cmdOffiziell.Visible = True
                 cmdOffiziell.ToolTipTitle = "Kein Offizielles Element, hier klicken um den Status einzuschalten"
             End If
@@ -81,10 +81,10 @@ Partial Public Class frmEditBeobachter
             ' editable name fields here. BatFinder gets them only in the BirdBase_Erweitert
             ' edition.
             Select Case _Beobachter.ID_Personentyp
-                Case clsEnums.ePersonentyp.BirdID, clsEnums.ePersonentyp.Beringer, clsEnums.ePersonentyp.Beringer_Verwalter, clsEnums.ePersonentyp.BirdFly
+                Case clsEnums.ePersonentyp.BirdBase_Zentrale, clsEnums.ePersonentyp.BirdBase_Beringer, clsEnums.ePersonentyp.BirdBase_Beringer, clsEnums.ePersonentyp.BirdBase_Helfer
                     blnAllowEditGeneric = False
-                Case clsEnums.ePersonentyp.BatFinder
-                    If Not Application.Version.AppEdition = clsEnums.eAppEdition.BirdBase_Erweitert Then
+                Case clsEnums.ePersonentyp.BatBase_Finder
+                    If Not Application.Version.AppEdition = clsEnums.eAppEdition.BirdBase Then
                         blnAllowEditGeneric = False
                     End If
             End Select
@@ -95,8 +95,8 @@ Partial Public Class frmEditBeobachter
         Dim blnAllowEditAccountServiceData As Boolean = blnAllowEditNoPublicBeob
         If blnAllowEditAccountServiceData = True Then
             Select Case _Beobachter.ID_Personentyp
-                Case clsEnums.ePersonentyp.BirdID, clsEnums.ePersonentyp.Beringer, clsEnums.ePersonentyp.BatFinder, clsEnums.ePersonentyp.Beringer_Verwalter, clsEnums.ePersonentyp.BirdFly
-                    If Not Application.Version.AppEdition = clsEnums.eAppEdition.BirdBase_Erweitert Then blnAllowEditAccountServiceData = False
+                Case clsEnums.ePersonentyp.BirdBase_Zentrale, clsEnums.ePersonentyp.BirdBase_Beringer, clsEnums.ePersonentyp.BatBase_Finder, clsEnums.ePersonentyp.BirdBase_Beringer, clsEnums.ePersonentyp.BirdBase_Helfer
+                    If Not Application.Version.AppEdition = clsEnums.eAppEdition.BirdBase Then blnAllowEditAccountServiceData = False
             End Select
         End If
 
@@ -105,8 +105,8 @@ Partial Public Class frmEditBeobachter
         ' centre, species and software fields and the group and licence buttons.
         Dim blnAllowEditBirdBaseOrte As Boolean = blnAllowEditNoPublicBeob
         If blnAllowEditBirdBaseOrte = True Then
-            If Not Me.ID_Personentyp = clsEnums.ePersonentyp.Beringer Then blnAllowEditBirdBaseOrte = False
-            If Not Application.Version.AppEdition = clsEnums.eAppEdition.BirdBase_Erweitert Then blnAllowEditBirdBaseOrte = False
+            If Not Me.ID_Personentyp = clsEnums.ePersonentyp.BirdBase_Beringer Then blnAllowEditBirdBaseOrte = False
+            If Not Application.Version.AppEdition = clsEnums.eAppEdition.BirdBase Then blnAllowEditBirdBaseOrte = False
             If Not Application.UserRights.AllowEditBirdBaseOrte = True Then blnAllowEditBirdBaseOrte = False
         End If
 
@@ -114,7 +114,7 @@ Partial Public Class frmEditBeobachter
         ' check. It controls the member buttons.
         Dim blnAllowEditBatBaseOrte As Boolean = blnAllowEditNoPublicBeob
         If blnAllowEditBatBaseOrte = True Then
-            If Not Me.ID_Personentyp = clsEnums.ePersonentyp.Finder Then blnAllowEditBatBaseOrte = False
+            If Not Me.ID_Personentyp = clsEnums.ePersonentyp.BirdBase_Finder Then blnAllowEditBatBaseOrte = False
             If Not Application.UserRights.AllowEditBatBaseOrte = True Then blnAllowEditBatBaseOrte = False
         End If
 
@@ -123,8 +123,8 @@ Partial Public Class frmEditBeobachter
         Dim blnAllowEditBirdBaseOrtePerson As Boolean = blnAllowEditNoPublicBeob
         If blnAllowEditBirdBaseOrtePerson = True Then
             Select Case _Beobachter.ID_Personentyp
-                Case clsEnums.ePersonentyp.BirdID, clsEnums.ePersonentyp.Beringer, clsEnums.ePersonentyp.Beringer_Verwalter, clsEnums.ePersonentyp.BirdFly
-                    If Not Application.Version.AppEdition = clsEnums.eAppEdition.BirdBase_Erweitert Then blnAllowEditBirdBaseOrtePerson = False
+                Case clsEnums.ePersonentyp.BirdBase_Zentrale, clsEnums.ePersonentyp.BirdBase_Beringer, clsEnums.ePersonentyp.BirdBase_Beringer, clsEnums.ePersonentyp.BirdBase_Helfer
+                    If Not Application.Version.AppEdition = clsEnums.eAppEdition.BirdBase Then blnAllowEditBirdBaseOrtePerson = False
                     If Not Application.UserRights.AllowEditBirdBaseOrte = True Then blnAllowEditBirdBaseOrtePerson = False
             End Select
         End If
@@ -135,16 +135,16 @@ Partial Public Class frmEditBeobachter
         If strTemp.Trim = "" Then
             'Bemerkung falls vorhanden wiedergeben --> hier z.B. Spracheinstellung
             Select Case ID_Personentyp
-                Case clsEnums.ePersonentyp.Finder, clsEnums.ePersonentyp.Pflegekraft
+                Case clsEnums.ePersonentyp.BirdBase_Finder, clsEnums.ePersonentyp.BirdBase_Helfer
                     If Not Application.UserRights.AllowEditBatBaseOrte Then
                         strTemp = "Der Beobachter ist ein BatBase-Beobachter. Sie können ggf. nicht alle Daten dieses Beobachters bearbeiten."
                     End If
-                Case clsEnums.ePersonentyp.BatFinder
-                    If Not Application.Version.AppEdition = clsEnums.eAppEdition.BirdBase_Erweitert Then
+                Case clsEnums.ePersonentyp.BatBase_Finder
+                    If Not Application.Version.AppEdition = clsEnums.eAppEdition.BirdBase Then
                         strTemp = "Der Beobachter ist ein BirdBase-Finder. Sie können ggf. nicht alle Daten dieses Beobachters bearbeiten."
                     End If
-                Case clsEnums.ePersonentyp.Beringer, clsEnums.ePersonentyp.Beringer_Verwalter, clsEnums.ePersonentyp.BirdFly
-                    If Not Application.UserRights.AllowEditBirdBaseOrte OrElse Not Application.Version.AppEdition = clsEnums.eAppEdition.BirdBase_Erweitert Then
+                Case clsEnums.ePersonentyp.BirdBase_Beringer, clsEnums.ePersonentyp.BirdBase_Beringer, clsEnums.ePersonentyp.BirdBase_Helfer
+                    If Not Application.UserRights.AllowEditBirdBaseOrte OrElse Not Application.Version.AppEdition = clsEnums.eAppEdition.BirdBase Then
                         strTemp = "Der Beobachter ist ein BirdBase-Beringer. Sie können ggf. nicht alle Daten dieses Beobachters bearbeiten."
                     End If
             End Select
@@ -211,7 +211,7 @@ Partial Public Class frmEditBeobachter
         ' Schutzstation reuses the Institution field for Namenszusatz. RefreshData repeats this
         ' mapping for the value, so the two places must stay in step.
         Select Case ID_Personentyp
-            Case clsEnums.ePersonentyp.Schutzstation
+            Case clsEnums.ePersonentyp.Behoerde
                 txtInstitution.Label = "Namenszusatz"
                 txtInstitution.Value = _Beobachter.Namenszusatz
             Case Else
@@ -317,7 +317,7 @@ Partial Public Class frmEditBeobachter
 
         ' Same Schutzstation mapping as in RefreshButtons.
         Select Case ID_Personentyp
-            Case clsEnums.ePersonentyp.Schutzstation
+            Case clsEnums.ePersonentyp.Behoerde
                 txtInstitution.Value = _Beobachter.Namenszusatz
             Case Else
                 txtInstitution.Value = _Beobachter.Institution
@@ -359,7 +359,7 @@ Partial Public Class frmEditBeobachter
                 ' Detail panels exist only for Finder and Pflegekraft (bat) and for Beringer and
                 ' BatFinder (bird). Other person types get no panel in Details mode.
                 Select Case ID_Personentyp
-                    Case clsEnums.ePersonentyp.Finder, clsEnums.ePersonentyp.Pflegekraft
+                    Case clsEnums.ePersonentyp.BirdBase_Finder, clsEnums.ePersonentyp.BirdBase_Helfer
                         Me.PanelDataBatBase.Visible = True
 
                         blnHideMasterDetailControls = False
@@ -367,7 +367,7 @@ Partial Public Class frmEditBeobachter
                         ' switch reloads them.
                         CheckCombo(txtAnsprechberinger, _Beobachter.GUID_Ansprechberinger)
                         FillGridMitglieder_BatBase()
-                    Case clsEnums.ePersonentyp.Beringer, clsEnums.ePersonentyp.BatFinder
+                    Case clsEnums.ePersonentyp.BirdBase_Beringer, clsEnums.ePersonentyp.BatBase_Finder
                         Me.PanelDataBirdBase.Visible = True
                         blnHideMasterDetailControls = False
 
@@ -413,7 +413,7 @@ Partial Public Class frmEditBeobachter
         ' Only Beringer gets the mode button. The public directory button below appears only for a
         ' new record (ID 0).
         Select Case ID_Personentyp
-            Case clsEnums.ePersonentyp.Beringer
+            Case clsEnums.ePersonentyp.BirdBase_Beringer
                 cmdDetailMode.Visible = True
         End Select
 

@@ -33,33 +33,33 @@ Partial Public Class frmEditBeobachter
             ' AddValue below puts "0" into the list if it is not there, so there is always an
             ' entry to select.
             s = "0"
-            If IsNumber(SelectedValue) Then
+            If clsGlobalFunctions.IsNumber(SelectedValue) Then
                 s = SelectedValue
             End If
             ' LoadCmb
-            If (txtAnrede.DataTable Is Nothing) Or (Not (_App.NetObjects.ComboBoxDatasets.InCache(eComboDatasetTyp.Ansprache))) Then
+            If (txtAnrede.DataTable Is Nothing) Or (Not (_App.NetObjects.ComboBoxDatasets.InCache(eComboDatasetTyp.Anrede))) Then
                 l.Clear()
-                l.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Ansprache))
+                l.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Anrede))
                 With txtAnrede
                     ' The user can only pick from the list, so the current value must be in the
                     ' table before Value is set.
-                    .Type = FilterTextBox.eType.ComboBox_NotEditable
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = ParentForm
 
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Ansprache), _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Ansprache), _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Ansprache), l)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Anrede), _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Anrede), _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Anrede), l)
 
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
                 ' On reuse, ClearValues runs before ContainsValue, so the check below works on the
                 ' reset table and not on the state left by an earlier call.
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtAnrede.DataTable, eComboDatasetTyp.Ansprache)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtAnrede.DataTable, eComboDatasetTyp.Anrede)
             End If
             ' Adds the record's value when the lookup lacks it, so an existing record still shows
             ' its stored value.
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtAnrede.DataTable, eComboDatasetTyp.Ansprache, s) Then
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtAnrede.DataTable, eComboDatasetTyp.Anrede, s) Then
 
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtAnrede.DataTable, eComboDatasetTyp.Ansprache, s)
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtAnrede.DataTable, eComboDatasetTyp.Anrede, s)
 
             End If
             ' Refresh comes after AddValue and before Value, so a row added just now can be
@@ -76,7 +76,7 @@ Partial Public Class frmEditBeobachter
         ' 
         If Control Is txtPersonentyp Then
             s = "0"
-            If IsNumber(SelectedValue) Then
+            If clsGlobalFunctions.IsNumber(SelectedValue) Then
                 s = SelectedValue
             End If
             ' LoadCmb
@@ -84,7 +84,7 @@ Partial Public Class frmEditBeobachter
                 l.Clear()
                 l.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.PersonenTyp))
                 With txtPersonentyp
-                    .Type = FilterTextBox.eType.ComboBox_NotEditable
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = ParentForm
                     ' Rows with ID_PersonenTyp 3 are left out, the same exclusion the Verweis
                     ' filter uses. If the record itself has type 3, AddValue below adds it back so
@@ -110,7 +110,7 @@ Partial Public Class frmEditBeobachter
         ' 
         If Control Is txtSprache Then
             s = "0"
-            If IsNumber(SelectedValue) Then
+            If clsGlobalFunctions.IsNumber(SelectedValue) Then
                 s = SelectedValue
             End If
             ' LoadCmb
@@ -118,7 +118,7 @@ Partial Public Class frmEditBeobachter
                 l.Clear()
                 l.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Sprache))
                 With txtSprache
-                    .Type = FilterTextBox.eType.ComboBox_NotEditable
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Sprache), _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Sprache), _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Sprache), l)
                     .IsShowAllIfOnlyOneLeft = True
@@ -145,24 +145,24 @@ Partial Public Class frmEditBeobachter
         '
         If Control Is txtBeringerStatus Then
             s = "0"
-            If IsNumber(SelectedValue) Then
+            If clsGlobalFunctions.IsNumber(SelectedValue) Then
                 s = SelectedValue
             End If
 
-            If (txtBeringerStatus.DataTable Is Nothing) Or (Not (_App.NetObjects.ComboBoxDatasets.InCache(eComboDatasetTyp.BeringerStatus))) Then
+            If (txtBeringerStatus.DataTable Is Nothing) Or (Not (_App.NetObjects.ComboBoxDatasets.InCache(eComboDatasetTyp.BirdBase_BeringerStatus))) Then
                 l.Clear()
-                l.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.BeringerStatus))
+                l.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.BirdBase_BeringerStatus))
                 With txtBeringerStatus
-                    .Type = FilterTextBox.eType.ComboBox_NotEditable
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.BeringerStatus), _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.BeringerStatus), _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.BeringerStatus), l)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.BirdBase_BeringerStatus), _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.BirdBase_BeringerStatus), _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.BirdBase_BeringerStatus), l)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtBeringerStatus.DataTable, eComboDatasetTyp.BeringerStatus)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtBeringerStatus.DataTable, eComboDatasetTyp.BirdBase_BeringerStatus)
             End If
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBeringerStatus.DataTable, eComboDatasetTyp.BeringerStatus, s) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtBeringerStatus.DataTable, eComboDatasetTyp.BeringerStatus, s)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBeringerStatus.DataTable, eComboDatasetTyp.BirdBase_BeringerStatus, s) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtBeringerStatus.DataTable, eComboDatasetTyp.BirdBase_BeringerStatus, s)
             End If
             If txtBeringerStatus.MustRefresh Then
                 txtBeringerStatus.Refresh()
@@ -176,24 +176,24 @@ Partial Public Class frmEditBeobachter
         '
         If Control Is txtAktivitaet Then
             s = "0"
-            If IsNumber(SelectedValue) Then
+            If clsGlobalFunctions.IsNumber(SelectedValue) Then
                 s = SelectedValue
             End If
 
-            If (txtAktivitaet.DataTable Is Nothing) Or (Not (_App.NetObjects.ComboBoxDatasets.InCache(eComboDatasetTyp.Erfassungsart))) Then
+            If (txtAktivitaet.DataTable Is Nothing) Or (Not (_App.NetObjects.ComboBoxDatasets.InCache(eComboDatasetTyp.BirdBase_BeringerAktivitaet))) Then
                 l.Clear()
-                l.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Erfassungsart))
+                l.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.BirdBase_BeringerAktivitaet))
                 With txtAktivitaet
-                    .Type = FilterTextBox.eType.ComboBox_NotEditable
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Erfassungsart), _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Erfassungsart), _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Erfassungsart), l)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.BirdBase_BeringerAktivitaet), _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.BirdBase_BeringerAktivitaet), _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.BirdBase_BeringerAktivitaet), l)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtAktivitaet.DataTable, eComboDatasetTyp.Erfassungsart)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtAktivitaet.DataTable, eComboDatasetTyp.BirdBase_BeringerAktivitaet)
             End If
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtAktivitaet.DataTable, eComboDatasetTyp.Erfassungsart, s) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtAktivitaet.DataTable, eComboDatasetTyp.Erfassungsart, s)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtAktivitaet.DataTable, eComboDatasetTyp.BirdBase_BeringerAktivitaet, s) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtAktivitaet.DataTable, eComboDatasetTyp.BirdBase_BeringerAktivitaet, s)
             End If
             If txtAktivitaet.MustRefresh Then
                 txtAktivitaet.Refresh()
@@ -208,25 +208,25 @@ Partial Public Class frmEditBeobachter
         '
         If Control Is txtMitteilung Then
             s = "0"
-            If IsNumber(SelectedValue) Then
+            If clsGlobalFunctions.IsNumber(SelectedValue) Then
                 s = SelectedValue
             End If
 
-            If (txtMitteilung.DataTable Is Nothing) Or (Not (_App.NetObjects.ComboBoxDatasets.InCache(eComboDatasetTyp.MitteilungsArt))) Then
+            If (txtMitteilung.DataTable Is Nothing) Or (Not (_App.NetObjects.ComboBoxDatasets.InCache(eComboDatasetTyp.BirdBase_BeringerMitteilung))) Then
                 l.Clear()
-                l.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.MitteilungsArt))
+                l.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.BirdBase_BeringerMitteilung))
                 With txtMitteilung
-                    .Type = FilterTextBox.eType.ComboBox_NotEditable
+                    .Type = FilterTextBox.eType.DropDownList
 
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.MitteilungsArt), _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.MitteilungsArt), _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.MitteilungsArt), l)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.BirdBase_BeringerMitteilung), _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.BirdBase_BeringerMitteilung), _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.BirdBase_BeringerMitteilung), l)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtMitteilung.DataTable, eComboDatasetTyp.MitteilungsArt)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtMitteilung.DataTable, eComboDatasetTyp.BirdBase_BeringerMitteilung)
             End If
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtMitteilung.DataTable, eComboDatasetTyp.MitteilungsArt, s) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtMitteilung.DataTable, eComboDatasetTyp.MitteilungsArt, s)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtMitteilung.DataTable, eComboDatasetTyp.BirdBase_BeringerMitteilung, s) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtMitteilung.DataTable, eComboDatasetTyp.BirdBase_BeringerMitteilung, s)
             End If
             If txtMitteilung.MustRefresh Then
                 txtMitteilung.Refresh()
@@ -258,21 +258,21 @@ Partial Public Class frmEditBeobachter
             If _Beobachter.ID_Beobachter > 0 Then
                 tmp_filter.Append(" AND NOT ID_Beobachter=" & _Beobachter.ID_Beobachter)
             End If
-            If (txtVerweis.DataTable Is Nothing) OrElse (Not (_App.NetObjects.ComboBoxDatasets.InCache(eComboDatasetTyp.VerweisAufBeobachter))) Then
+            If (txtVerweis.DataTable Is Nothing) OrElse (Not (_App.NetObjects.ComboBoxDatasets.InCache(eComboDatasetTyp.Beobachter))) Then
                 l.Clear()
-                l.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.VerweisAufBeobachter))
+                l.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Beobachter))
                 With txtVerweis
-                    .Type = FilterTextBox.eType.ComboBox_NotEditable
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.VerweisAufBeobachter, , , , tmp_filter.ToString, ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.VerweisAufBeobachter), _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.VerweisAufBeobachter), l)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Beobachter, , , , tmp_filter.ToString, ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Beobachter), _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Beobachter), l)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtVerweis.DataTable, eComboDatasetTyp.VerweisAufBeobachter)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtVerweis.DataTable, eComboDatasetTyp.Beobachter)
             End If
 
-            If Not (_App.NetObjects.ComboBoxDatasets.ContainsValue(txtVerweis.DataTable, eComboDatasetTyp.VerweisAufBeobachter, s)) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtVerweis.DataTable, eComboDatasetTyp.VerweisAufBeobachter, s)
+            If Not (_App.NetObjects.ComboBoxDatasets.ContainsValue(txtVerweis.DataTable, eComboDatasetTyp.Beobachter, s)) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtVerweis.DataTable, eComboDatasetTyp.Beobachter, s)
 
             End If
 
@@ -295,22 +295,22 @@ Partial Public Class frmEditBeobachter
                 s = NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(Guid.Empty.ToString)
             End If
 
-            If (txtAnsprechberinger.DataTable Is Nothing) OrElse (Not (_App.NetObjects.ComboBoxDatasets.InCache(eComboDatasetTyp.DefaultBeobachter))) Then
+            If (txtAnsprechberinger.DataTable Is Nothing) OrElse (Not (_App.NetObjects.ComboBoxDatasets.InCache(eComboDatasetTyp.BirdBase_Beringer))) Then
                 l.Clear()
-                l.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.DefaultBeobachter))
+                l.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.BirdBase_Beringer))
                 With txtAnsprechberinger
-                    .Type = FilterTextBox.eType.ComboBox_NotEditable
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.DefaultBeobachter), _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.DefaultBeobachter), _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.DefaultBeobachter), l)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.BirdBase_Beringer), _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.BirdBase_Beringer), _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.BirdBase_Beringer), l)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtAnsprechberinger.DataTable, eComboDatasetTyp.DefaultBeobachter)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtAnsprechberinger.DataTable, eComboDatasetTyp.BirdBase_Beringer)
 
             End If
-            If Not (_App.NetObjects.ComboBoxDatasets.ContainsValue(txtAnsprechberinger.DataTable, eComboDatasetTyp.DefaultBeobachter, s)) Then
+            If Not (_App.NetObjects.ComboBoxDatasets.ContainsValue(txtAnsprechberinger.DataTable, eComboDatasetTyp.BirdBase_Beringer, s)) Then
 
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtAnsprechberinger.DataTable, eComboDatasetTyp.DefaultBeobachter, s)
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtAnsprechberinger.DataTable, eComboDatasetTyp.BirdBase_Beringer, s)
 
             End If
 
@@ -326,24 +326,24 @@ Partial Public Class frmEditBeobachter
         '
         If Control Is txtAdressierung Then
             s = "0"
-            If IsNumber(SelectedValue) Then
+            If clsGlobalFunctions.IsNumber(SelectedValue) Then
                 s = SelectedValue
             End If
 
-            If (txtAdressierung.DataTable Is Nothing) Or (Not (_App.NetObjects.ComboBoxDatasets.InCache(eComboDatasetTyp.PA_Adressierung))) Then
+            If (txtAdressierung.DataTable Is Nothing) Or (Not (_App.NetObjects.ComboBoxDatasets.InCache(eComboDatasetTyp.BirdBase_BeringerAdressierung))) Then
                 l.Clear()
-                l.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.PA_Adressierung))
+                l.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.BirdBase_BeringerAdressierung))
                 With txtAdressierung
-                    .Type = FilterTextBox.eType.ComboBox_NotEditable
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.PA_Adressierung), _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.PA_Adressierung), _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.PA_Adressierung), l)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.BirdBase_BeringerAdressierung), _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.BirdBase_BeringerAdressierung), _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.BirdBase_BeringerAdressierung), l)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtAdressierung.DataTable, eComboDatasetTyp.PA_Adressierung)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtAdressierung.DataTable, eComboDatasetTyp.BirdBase_BeringerAdressierung)
             End If
-            If Not (_App.NetObjects.ComboBoxDatasets.ContainsValue(txtAdressierung.DataTable, eComboDatasetTyp.PA_Adressierung, s)) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtAdressierung.DataTable, eComboDatasetTyp.PA_Adressierung, s)
+            If Not (_App.NetObjects.ComboBoxDatasets.ContainsValue(txtAdressierung.DataTable, eComboDatasetTyp.BirdBase_BeringerAdressierung, s)) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtAdressierung.DataTable, eComboDatasetTyp.BirdBase_BeringerAdressierung, s)
             End If
             If txtAdressierung.MustRefresh Then
                 txtAdressierung.Refresh()
@@ -363,24 +363,24 @@ Partial Public Class frmEditBeobachter
                 s = NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(Guid.Empty.ToString)
             End If
 
-            If (txtLand.DataTable Is Nothing) Or (Not (_App.NetObjects.ComboBoxDatasets.InCache(eComboDatasetTyp.Land))) Then
+            If (txtLand.DataTable Is Nothing) Or (Not (_App.NetObjects.ComboBoxDatasets.InCache(eComboDatasetTyp.AdministrativeEinheiten))) Then
                 l.Clear()
-                l.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Land))
+                l.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.AdministrativeEinheiten))
 
                 With txtLand
-                    .Type = FilterTextBox.eType.ComboBox_NotEditable
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = ParentForm
                     ' Only rows with ID_Regiontyp 2 are listed. A stored country outside that set
                     ' is added back by AddValue.
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Land, , , , "ID_Regiontyp=" & 2, ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Land), _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Land), l)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.AdministrativeEinheiten, , , , "ID_Regiontyp=" & 2, ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.AdministrativeEinheiten), _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.AdministrativeEinheiten), l)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtLand.DataTable, eComboDatasetTyp.Land)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtLand.DataTable, eComboDatasetTyp.AdministrativeEinheiten)
             End If
-            If Not (_App.NetObjects.ComboBoxDatasets.ContainsValue(txtLand.DataTable, eComboDatasetTyp.Land, s)) Then
+            If Not (_App.NetObjects.ComboBoxDatasets.ContainsValue(txtLand.DataTable, eComboDatasetTyp.AdministrativeEinheiten, s)) Then
 
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtLand.DataTable, eComboDatasetTyp.Land, s)
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtLand.DataTable, eComboDatasetTyp.AdministrativeEinheiten, s)
 
             End If
             If txtLand.MustRefresh Then
@@ -401,11 +401,11 @@ Partial Public Class frmEditBeobachter
             ' Value is set to it anyway.
             If (txtSynchronisation.DataTable Is Nothing) Then
                 l.Clear()
-                l.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.SynchronisationsStatus))
+                l.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Synchronisation))
                 With txtSynchronisation
-                    .Type = FilterTextBox.eType.ComboBox_NotEditable
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.SynchronisationsStatus, False), _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.SynchronisationsStatus), _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.SynchronisationsStatus), l)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Synchronisation, False), _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Synchronisation), _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Synchronisation), l)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             End If

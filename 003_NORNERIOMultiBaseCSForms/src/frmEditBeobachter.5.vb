@@ -18,7 +18,7 @@ Partial Public Class frmEditBeobachter
 
 		Me.UseWaitCursor = True
 		Me.Cursor = Cursors.WaitCursor
-		Application.DoEvents()
+		System.Windows.Forms.Application.DoEvents()
 
 		_Beobachter = New clsBeobachter(_App, _ID_Beobachter)
 		If _ID_Beobachter = 0 Then
@@ -75,7 +75,7 @@ Partial Public Class frmEditBeobachter
 		txtBeobachter.Focus()
 		Me.UseWaitCursor = False
 		Me.Cursor = Cursors.Default
-		Application.DoEvents()
+		System.Windows.Forms.Application.DoEvents()
 
 
 	End Sub
@@ -83,7 +83,7 @@ Partial Public Class frmEditBeobachter
 	Private Sub FillGridMitglieder_BatBase()
 
 		Select Case ID_Personentyp
-			Case clsEnums.ePersonentyp.Beringergemeinschaft
+			Case clsEnums.ePersonentyp.BatBase_Beringer
 			Case Else : Exit Sub
 		End Select
 
@@ -119,8 +119,8 @@ Partial Public Class frmEditBeobachter
 		' FillGridGruppen_BirdBase fills it for Beringergruppe. The type guards keep the two
 		' from overwriting each other.
 		Select Case ID_Personentyp
-			Case clsEnums.ePersonentyp.BeringungsGemeinschaft,
-				 clsEnums.ePersonentyp.Beringerkollektiv
+			Case clsEnums.ePersonentyp.BatBase_Beringer,
+				 clsEnums.ePersonentyp.BatBase_Beringer
 			Case Else : Exit Sub
 		End Select
 
@@ -166,7 +166,7 @@ Partial Public Class frmEditBeobachter
 	Private Sub FillGridGruppen_BirdBase()
 
 		Select Case ID_Personentyp
-			Case clsEnums.ePersonentyp.Beringergruppe
+			Case clsEnums.ePersonentyp.BirdBase_BeringerGruppe
 			Case Else : Exit Sub
 		End Select
 
@@ -271,7 +271,7 @@ Partial Public Class frmEditBeobachter
 			Select Case ID_Personentyp
 				' For an Institution, the txtInstitution field is stored as Namenszusatz.
 				' Every other type stores it as Institution.
-				Case clsEnums.ePersonentyp.Institution : .Namenszusatz = txtInstitution.Value
+				Case clsEnums.ePersonentyp.Behoerde : .Namenszusatz = txtInstitution.Value
 				Case Else : .Institution = txtInstitution.Value
 			End Select
 			' An empty or unparseable date clears the stored birth date rather than keeping
@@ -364,7 +364,7 @@ Partial Public Class frmEditBeobachter
 	End Sub
 
 	Private Sub AddMitglied_BatBase()
-		Dim Dlg As New frmListSearch
+		Dim Dlg As New NORNERIO.Standard.Components.Forms.DevEx.frmListSearch
 
 		Dim MsgError As String = ""
 		If Not _Beobachter.CanEdit(MsgError, False) Then
@@ -406,7 +406,7 @@ Partial Public Class frmEditBeobachter
 	End Sub
 
 	Private Sub AddMitglied_BirdBase()
-		Dim Dlg As New frmListSearch
+		Dim Dlg As New NORNERIO.Standard.Components.Forms.DevEx.frmListSearch
 
 		Dim MsgError As String = ""
 		If Not _Beobachter.CanEdit(MsgError, False) Then
@@ -430,7 +430,7 @@ Partial Public Class frmEditBeobachter
 
 			' Unlike the BatBase variant, this list draws from the Bringer dataset and also
 			' shows Code_Beringer.
-			.Datatable = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Bringer, False)
+			.Datatable = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_BeringerUndFinder, False)
 			.IndexColumn = "GUID_Beobachter"
 			.HeaderTitle = "Beobachter hinzufügen"
 			.Text = "MultiBaseCS"
@@ -648,7 +648,7 @@ Partial Public Class frmEditBeobachter
 #Region "Gruppen"
 
 	Private Sub AddGruppe_BirdBase()
-		Dim Dlg As New frmListSearch
+		Dim Dlg As New NORNERIO.Standard.Components.Forms.DevEx.frmListSearch
 
 		Dim MsgError As String = ""
 		If Not _Beobachter.CanEdit(MsgError, False) Then
@@ -669,7 +669,7 @@ Partial Public Class frmEditBeobachter
 			.ExcludeSearchColumns.Add("Euring")
 			.ExcludeSearchColumns.Add("STDTableRow")
 			.ExcludeSearchColumns.Add("ID_Beobachter")
-			.Datatable = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Beringergruppen, False)
+			.Datatable = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_BeringerGruppen, False)
 			.IndexColumn = "GUID_Beobachter"
 			.HeaderTitle = "Gruppe hinzufügen"
 			.Text = "MultiBaseCS"

@@ -138,7 +138,7 @@ Partial Public Class frmEditBeobachter
 
     Select Case ID_Personentyp
 
-      Case ePersonentyp.User
+      Case ePersonentyp.KeineAuswahl
         Me._ContextMenu_DisplayMode.Items.Item(cMenu_DisplayMode_Details.ToString).Visible = True
         Me._ContextMenu_DisplayMode.Items.Item(cMenu_DisplayMode_Gruppenzuordnung.ToString).Visible = True
         Me._ContextMenu_DisplayMode.Items.Item(cMenu_DisplayMode_Lizenzen.ToString).Visible = True
@@ -261,7 +261,7 @@ Partial Public Class frmEditBeobachter
       Exit Sub
     End If
 
-    If _App.User.HasRights(eUserRights.ItemLocking, "", "", "") = False Then
+    If _App.User.HasRights(eUserRights.eEditLockStatus, "", "", "") = False Then
       RefreshButtons()
       Exit Sub
     End If
@@ -353,7 +353,7 @@ Partial Public Class frmEditBeobachter
 
     ' Owner relations need a user tied to an owner (ID_Owner > 0); otherwise nothing is changed.
     If _App.UserRights.ID_Owner > 0 Then
-      bl = _App.User.HasRights(eUserRights.OwnerRelations, "", "", "")
+      bl = _App.User.HasRights(eUserRights.eEditOffiziellStatus, "", "", "")
     Else
       bl = False
     End If

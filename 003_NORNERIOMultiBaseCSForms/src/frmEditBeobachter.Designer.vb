@@ -180,7 +180,7 @@ Partial Class frmEditBeobachter
         Me.txtSynchronisation.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtSynchronisation.DataFilter = ""
         Me.txtSynchronisation.DataTable = Nothing
-        Me.txtSynchronisation.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Column
+        Me.txtSynchronisation.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtSynchronisation.DisplayMember = ""
         Me.txtSynchronisation.ExcludeSearchColumns = CType(resources.GetObject("txtSynchronisation.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtSynchronisation.InfoText = ""
@@ -225,7 +225,7 @@ Partial Class frmEditBeobachter
         Me.txtSynchronisation.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtSynchronisation.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtSynchronisation.Ticks = CType(0, Long)
-        Me.txtSynchronisation.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.List
+        Me.txtSynchronisation.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtSynchronisation.Value = ""
         Me.txtSynchronisation.ValueMember = ""
         Me.txtSynchronisation.VisibleColumns = CType(resources.GetObject("txtSynchronisation.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -240,7 +240,7 @@ Partial Class frmEditBeobachter
         Me.txtAnrede.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtAnrede.DataFilter = ""
         Me.txtAnrede.DataTable = Nothing
-        Me.txtAnrede.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Column
+        Me.txtAnrede.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtAnrede.DisplayMember = ""
         Me.txtAnrede.ExcludeSearchColumns = CType(resources.GetObject("txtAnrede.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtAnrede.InfoText = ""
@@ -285,7 +285,7 @@ Partial Class frmEditBeobachter
         Me.txtAnrede.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnrede.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtAnrede.Ticks = CType(0, Long)
-        Me.txtAnrede.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.List
+        Me.txtAnrede.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtAnrede.Value = ""
         Me.txtAnrede.ValueMember = ""
         Me.txtAnrede.VisibleColumns = CType(resources.GetObject("txtAnrede.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -317,11 +317,11 @@ Partial Class frmEditBeobachter
         Me.txtGeburtsdatum.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtGeburtsdatum.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtGeburtsdatum.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtGeburtsdatum.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Nothing
+        Me.txtGeburtsdatum.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtGeburtsdatum.ButtonTabStop = False
         Me.txtGeburtsdatum.ButtonToolTip = ""
         Me.txtGeburtsdatum.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtGeburtsdatum.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.And_Connection
+        Me.txtGeburtsdatum.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtGeburtsdatum.ContextMenuInt = Nothing
         Me.txtGeburtsdatum.DisplayMember = ""
         Me.txtGeburtsdatum.DisplayText = ""
@@ -363,7 +363,7 @@ Partial Class frmEditBeobachter
         Me.txtGeburtsdatum.TextColor = System.Drawing.Color.Black
         Me.txtGeburtsdatum.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtGeburtsdatum.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtGeburtsdatum.Type = NORNERIO.Standard.Controls.Eingabe.eType.Datum_Monat_Jahr
+        Me.txtGeburtsdatum.Type = NORNERIO.Standard.Controls.Eingabe.eType.Datum
         Me.txtGeburtsdatum.Value = ""
         Me.txtGeburtsdatum.ValueMember = ""
         '
@@ -375,11 +375,11 @@ Partial Class frmEditBeobachter
         Me.txtInstitution.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtInstitution.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtInstitution.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtInstitution.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Nothing
+        Me.txtInstitution.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtInstitution.ButtonTabStop = False
         Me.txtInstitution.ButtonToolTip = ""
         Me.txtInstitution.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtInstitution.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.And_Connection
+        Me.txtInstitution.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtInstitution.ContextMenuInt = Nothing
         Me.txtInstitution.DisplayMember = ""
         Me.txtInstitution.DisplayText = ""
@@ -421,7 +421,7 @@ Partial Class frmEditBeobachter
         Me.txtInstitution.TextColor = System.Drawing.Color.Black
         Me.txtInstitution.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtInstitution.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtInstitution.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text_Einfach
+        Me.txtInstitution.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtInstitution.Value = ""
         Me.txtInstitution.ValueMember = ""
         '
@@ -434,7 +434,7 @@ Partial Class frmEditBeobachter
         Me.txtSprache.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtSprache.DataFilter = ""
         Me.txtSprache.DataTable = Nothing
-        Me.txtSprache.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Column
+        Me.txtSprache.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtSprache.DisplayMember = ""
         Me.txtSprache.ExcludeSearchColumns = CType(resources.GetObject("txtSprache.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtSprache.InfoText = ""
@@ -479,7 +479,7 @@ Partial Class frmEditBeobachter
         Me.txtSprache.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtSprache.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtSprache.Ticks = CType(0, Long)
-        Me.txtSprache.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.List
+        Me.txtSprache.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtSprache.Value = ""
         Me.txtSprache.ValueMember = ""
         Me.txtSprache.VisibleColumns = CType(resources.GetObject("txtSprache.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -493,11 +493,11 @@ Partial Class frmEditBeobachter
         Me.txtFax.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtFax.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtFax.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtFax.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Nothing
+        Me.txtFax.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtFax.ButtonTabStop = False
         Me.txtFax.ButtonToolTip = ""
         Me.txtFax.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtFax.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.And_Connection
+        Me.txtFax.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtFax.ContextMenuInt = Nothing
         Me.txtFax.DisplayMember = ""
         Me.txtFax.DisplayText = ""
@@ -539,7 +539,7 @@ Partial Class frmEditBeobachter
         Me.txtFax.TextColor = System.Drawing.Color.Black
         Me.txtFax.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtFax.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtFax.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text_Einfach
+        Me.txtFax.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtFax.Value = ""
         Me.txtFax.ValueMember = ""
         '
@@ -551,11 +551,11 @@ Partial Class frmEditBeobachter
         Me.txtRegion.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtRegion.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtRegion.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtRegion.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Nothing
+        Me.txtRegion.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtRegion.ButtonTabStop = False
         Me.txtRegion.ButtonToolTip = ""
         Me.txtRegion.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtRegion.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.And_Connection
+        Me.txtRegion.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtRegion.ContextMenuInt = Nothing
         Me.txtRegion.DisplayMember = ""
         Me.txtRegion.DisplayText = ""
@@ -597,7 +597,7 @@ Partial Class frmEditBeobachter
         Me.txtRegion.TextColor = System.Drawing.Color.Black
         Me.txtRegion.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtRegion.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtRegion.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text_Einfach
+        Me.txtRegion.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtRegion.Value = ""
         Me.txtRegion.ValueMember = ""
         '
@@ -610,7 +610,7 @@ Partial Class frmEditBeobachter
         Me.txtPersonentyp.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtPersonentyp.DataFilter = ""
         Me.txtPersonentyp.DataTable = Nothing
-        Me.txtPersonentyp.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Column
+        Me.txtPersonentyp.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtPersonentyp.DisplayMember = ""
         Me.txtPersonentyp.ExcludeSearchColumns = CType(resources.GetObject("txtPersonentyp.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtPersonentyp.InfoText = ""
@@ -655,7 +655,7 @@ Partial Class frmEditBeobachter
         Me.txtPersonentyp.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtPersonentyp.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtPersonentyp.Ticks = CType(0, Long)
-        Me.txtPersonentyp.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Tree
+        Me.txtPersonentyp.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtPersonentyp.Value = ""
         Me.txtPersonentyp.ValueMember = ""
         Me.txtPersonentyp.VisibleColumns = CType(resources.GetObject("txtPersonentyp.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -670,11 +670,11 @@ Partial Class frmEditBeobachter
         Me.txtBemerkung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBemerkung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBemerkung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Nothing
+        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtBemerkung.ButtonTabStop = False
         Me.txtBemerkung.ButtonToolTip = ""
         Me.txtBemerkung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.And_Connection
+        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtBemerkung.ContextMenuInt = Nothing
         Me.txtBemerkung.DisplayMember = ""
         Me.txtBemerkung.DisplayText = ""
@@ -716,7 +716,7 @@ Partial Class frmEditBeobachter
         Me.txtBemerkung.TextColor = System.Drawing.Color.Black
         Me.txtBemerkung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBemerkung.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text_Einfach
+        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBemerkung.Value = ""
         Me.txtBemerkung.ValueMember = ""
         '
@@ -728,11 +728,11 @@ Partial Class frmEditBeobachter
         Me.txteMail.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txteMail.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txteMail.BackGroundColor = System.Drawing.Color.Empty
-        Me.txteMail.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Nothing
+        Me.txteMail.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txteMail.ButtonTabStop = False
         Me.txteMail.ButtonToolTip = ""
         Me.txteMail.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txteMail.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.And_Connection
+        Me.txteMail.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txteMail.ContextMenuInt = Nothing
         Me.txteMail.DisplayMember = ""
         Me.txteMail.DisplayText = ""
@@ -774,7 +774,7 @@ Partial Class frmEditBeobachter
         Me.txteMail.TextColor = System.Drawing.Color.Black
         Me.txteMail.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txteMail.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txteMail.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text_Einfach
+        Me.txteMail.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txteMail.Value = ""
         Me.txteMail.ValueMember = ""
         '
@@ -787,7 +787,7 @@ Partial Class frmEditBeobachter
         Me.txtLand.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtLand.DataFilter = ""
         Me.txtLand.DataTable = Nothing
-        Me.txtLand.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Column
+        Me.txtLand.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtLand.DisplayMember = ""
         Me.txtLand.ExcludeSearchColumns = CType(resources.GetObject("txtLand.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtLand.InfoText = ""
@@ -832,7 +832,7 @@ Partial Class frmEditBeobachter
         Me.txtLand.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtLand.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtLand.Ticks = CType(0, Long)
-        Me.txtLand.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Tree
+        Me.txtLand.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtLand.Value = ""
         Me.txtLand.ValueMember = ""
         Me.txtLand.VisibleColumns = CType(resources.GetObject("txtLand.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -846,11 +846,11 @@ Partial Class frmEditBeobachter
         Me.txtMobiltelefon.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtMobiltelefon.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtMobiltelefon.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtMobiltelefon.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Nothing
+        Me.txtMobiltelefon.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtMobiltelefon.ButtonTabStop = False
         Me.txtMobiltelefon.ButtonToolTip = ""
         Me.txtMobiltelefon.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtMobiltelefon.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.And_Connection
+        Me.txtMobiltelefon.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtMobiltelefon.ContextMenuInt = Nothing
         Me.txtMobiltelefon.DisplayMember = ""
         Me.txtMobiltelefon.DisplayText = ""
@@ -892,7 +892,7 @@ Partial Class frmEditBeobachter
         Me.txtMobiltelefon.TextColor = System.Drawing.Color.Black
         Me.txtMobiltelefon.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtMobiltelefon.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtMobiltelefon.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text_Einfach
+        Me.txtMobiltelefon.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtMobiltelefon.Value = ""
         Me.txtMobiltelefon.ValueMember = ""
         '
@@ -904,11 +904,11 @@ Partial Class frmEditBeobachter
         Me.txtTelefon.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtTelefon.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtTelefon.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtTelefon.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Nothing
+        Me.txtTelefon.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtTelefon.ButtonTabStop = False
         Me.txtTelefon.ButtonToolTip = ""
         Me.txtTelefon.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtTelefon.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.And_Connection
+        Me.txtTelefon.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtTelefon.ContextMenuInt = Nothing
         Me.txtTelefon.DisplayMember = ""
         Me.txtTelefon.DisplayText = ""
@@ -950,7 +950,7 @@ Partial Class frmEditBeobachter
         Me.txtTelefon.TextColor = System.Drawing.Color.Black
         Me.txtTelefon.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtTelefon.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtTelefon.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text_Einfach
+        Me.txtTelefon.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtTelefon.Value = ""
         Me.txtTelefon.ValueMember = ""
         '
@@ -962,11 +962,11 @@ Partial Class frmEditBeobachter
         Me.txtStrasse.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtStrasse.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtStrasse.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtStrasse.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Nothing
+        Me.txtStrasse.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtStrasse.ButtonTabStop = False
         Me.txtStrasse.ButtonToolTip = ""
         Me.txtStrasse.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtStrasse.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.And_Connection
+        Me.txtStrasse.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtStrasse.ContextMenuInt = Nothing
         Me.txtStrasse.DisplayMember = ""
         Me.txtStrasse.DisplayText = ""
@@ -1008,7 +1008,7 @@ Partial Class frmEditBeobachter
         Me.txtStrasse.TextColor = System.Drawing.Color.Black
         Me.txtStrasse.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtStrasse.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtStrasse.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text_Einfach
+        Me.txtStrasse.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtStrasse.Value = ""
         Me.txtStrasse.ValueMember = ""
         '
@@ -1020,11 +1020,11 @@ Partial Class frmEditBeobachter
         Me.txtOrt.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtOrt.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtOrt.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtOrt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Nothing
+        Me.txtOrt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtOrt.ButtonTabStop = False
         Me.txtOrt.ButtonToolTip = ""
         Me.txtOrt.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtOrt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.And_Connection
+        Me.txtOrt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtOrt.ContextMenuInt = Nothing
         Me.txtOrt.DisplayMember = ""
         Me.txtOrt.DisplayText = ""
@@ -1066,7 +1066,7 @@ Partial Class frmEditBeobachter
         Me.txtOrt.TextColor = System.Drawing.Color.Black
         Me.txtOrt.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtOrt.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtOrt.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text_Einfach
+        Me.txtOrt.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtOrt.Value = ""
         Me.txtOrt.ValueMember = ""
         '
@@ -1076,11 +1076,11 @@ Partial Class frmEditBeobachter
         Me.txtPLZ.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtPLZ.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtPLZ.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtPLZ.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Nothing
+        Me.txtPLZ.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtPLZ.ButtonTabStop = False
         Me.txtPLZ.ButtonToolTip = ""
         Me.txtPLZ.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtPLZ.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.And_Connection
+        Me.txtPLZ.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtPLZ.ContextMenuInt = Nothing
         Me.txtPLZ.DisplayMember = ""
         Me.txtPLZ.DisplayText = ""
@@ -1122,7 +1122,7 @@ Partial Class frmEditBeobachter
         Me.txtPLZ.TextColor = System.Drawing.Color.Black
         Me.txtPLZ.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtPLZ.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtPLZ.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text_Einfach
+        Me.txtPLZ.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtPLZ.Value = ""
         Me.txtPLZ.ValueMember = ""
         '
@@ -1134,11 +1134,11 @@ Partial Class frmEditBeobachter
         Me.txtNachname.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtNachname.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtNachname.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtNachname.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Nothing
+        Me.txtNachname.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtNachname.ButtonTabStop = False
         Me.txtNachname.ButtonToolTip = ""
         Me.txtNachname.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtNachname.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.And_Connection
+        Me.txtNachname.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtNachname.ContextMenuInt = Nothing
         Me.txtNachname.DisplayMember = ""
         Me.txtNachname.DisplayText = ""
@@ -1180,7 +1180,7 @@ Partial Class frmEditBeobachter
         Me.txtNachname.TextColor = System.Drawing.Color.Black
         Me.txtNachname.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtNachname.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtNachname.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text_Einfach
+        Me.txtNachname.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtNachname.Value = ""
         Me.txtNachname.ValueMember = ""
         '
@@ -1192,11 +1192,11 @@ Partial Class frmEditBeobachter
         Me.txtVorname.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtVorname.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtVorname.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtVorname.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Nothing
+        Me.txtVorname.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtVorname.ButtonTabStop = False
         Me.txtVorname.ButtonToolTip = ""
         Me.txtVorname.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtVorname.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.And_Connection
+        Me.txtVorname.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtVorname.ContextMenuInt = Nothing
         Me.txtVorname.DisplayMember = ""
         Me.txtVorname.DisplayText = ""
@@ -1238,7 +1238,7 @@ Partial Class frmEditBeobachter
         Me.txtVorname.TextColor = System.Drawing.Color.Black
         Me.txtVorname.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtVorname.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtVorname.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text_Einfach
+        Me.txtVorname.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtVorname.Value = ""
         Me.txtVorname.ValueMember = ""
         '
@@ -1259,11 +1259,11 @@ Partial Class frmEditBeobachter
         Me.txtBeobachter.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBeobachter.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBeobachter.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBeobachter.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Nothing
+        Me.txtBeobachter.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtBeobachter.ButtonTabStop = False
         Me.txtBeobachter.ButtonToolTip = ""
         Me.txtBeobachter.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBeobachter.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.And_Connection
+        Me.txtBeobachter.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtBeobachter.ContextMenuInt = Nothing
         Me.txtBeobachter.DisplayMember = ""
         Me.txtBeobachter.DisplayText = ""
@@ -1305,7 +1305,7 @@ Partial Class frmEditBeobachter
         Me.txtBeobachter.TextColor = System.Drawing.Color.Black
         Me.txtBeobachter.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBeobachter.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtBeobachter.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text_Einfach
+        Me.txtBeobachter.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBeobachter.Value = ""
         Me.txtBeobachter.ValueMember = ""
         '
@@ -1317,11 +1317,11 @@ Partial Class frmEditBeobachter
         Me.txtGUIDBeobachter.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtGUIDBeobachter.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtGUIDBeobachter.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtGUIDBeobachter.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Nothing
+        Me.txtGUIDBeobachter.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtGUIDBeobachter.ButtonTabStop = False
         Me.txtGUIDBeobachter.ButtonToolTip = ""
         Me.txtGUIDBeobachter.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtGUIDBeobachter.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.And_Connection
+        Me.txtGUIDBeobachter.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtGUIDBeobachter.ContextMenuInt = Nothing
         Me.txtGUIDBeobachter.DisplayMember = ""
         Me.txtGUIDBeobachter.DisplayText = ""
@@ -1363,7 +1363,7 @@ Partial Class frmEditBeobachter
         Me.txtGUIDBeobachter.TextColor = System.Drawing.Color.Black
         Me.txtGUIDBeobachter.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtGUIDBeobachter.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtGUIDBeobachter.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text_Einfach
+        Me.txtGUIDBeobachter.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtGUIDBeobachter.Value = ""
         Me.txtGUIDBeobachter.ValueMember = ""
         '
@@ -1454,7 +1454,7 @@ Partial Class frmEditBeobachter
         Me.GridGroupingControlLizenzen.ColumnMinWidth = 100
         Me.GridGroupingControlLizenzen.Dock = System.Windows.Forms.DockStyle.Fill
         Me.GridGroupingControlLizenzen.ExcludeColumns = CType(resources.GetObject("GridGroupingControlLizenzen.ExcludeColumns"), System.Collections.Generic.List(Of String))
-        Me.GridGroupingControlLizenzen.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.NoFilter
+        Me.GridGroupingControlLizenzen.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.Simple
         Me.GridGroupingControlLizenzen.InternContextmenuOnHeaders_Enabled = False
         Me.GridGroupingControlLizenzen.InternContextmenuOnHeaders_ShowColumnSchema = False
         Me.GridGroupingControlLizenzen.InternContextmenuOnHeaders_ShowColumnSelector = False
@@ -1474,7 +1474,7 @@ Partial Class frmEditBeobachter
         Me.GridGroupingControlLizenzen.IsUseGridLines = False
         Me.GridGroupingControlLizenzen.IsUseInternColumnRemove = False
         Me.GridGroupingControlLizenzen.IsUseInternColumnSelection = False
-        Me.GridGroupingControlLizenzen.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.TreeBold
+        Me.GridGroupingControlLizenzen.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.[Default]
         Me.GridGroupingControlLizenzen.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.Small
         Me.GridGroupingControlLizenzen.Location = New System.Drawing.Point(0, 31)
         Me.GridGroupingControlLizenzen.MaxRowsFilterBar = 50000
@@ -1674,7 +1674,7 @@ Partial Class frmEditBeobachter
         Me.txtAnsprechberinger.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtAnsprechberinger.DataFilter = ""
         Me.txtAnsprechberinger.DataTable = Nothing
-        Me.txtAnsprechberinger.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Column
+        Me.txtAnsprechberinger.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtAnsprechberinger.DisplayMember = ""
         Me.txtAnsprechberinger.ExcludeSearchColumns = CType(resources.GetObject("txtAnsprechberinger.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtAnsprechberinger.InfoText = ""
@@ -1719,7 +1719,7 @@ Partial Class frmEditBeobachter
         Me.txtAnsprechberinger.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnsprechberinger.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtAnsprechberinger.Ticks = CType(0, Long)
-        Me.txtAnsprechberinger.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.List
+        Me.txtAnsprechberinger.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtAnsprechberinger.Value = ""
         Me.txtAnsprechberinger.ValueMember = ""
         Me.txtAnsprechberinger.VisibleColumns = CType(resources.GetObject("txtAnsprechberinger.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1733,11 +1733,11 @@ Partial Class frmEditBeobachter
         Me.txtBeringungen.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBeringungen.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBeringungen.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBeringungen.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Nothing
+        Me.txtBeringungen.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtBeringungen.ButtonTabStop = False
         Me.txtBeringungen.ButtonToolTip = ""
         Me.txtBeringungen.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBeringungen.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.And_Connection
+        Me.txtBeringungen.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtBeringungen.ContextMenuInt = Nothing
         Me.txtBeringungen.DisplayMember = ""
         Me.txtBeringungen.DisplayText = ""
@@ -1780,7 +1780,7 @@ Partial Class frmEditBeobachter
         Me.txtBeringungen.TextColor = System.Drawing.Color.Black
         Me.txtBeringungen.TextReadOnlyBackColor = System.Drawing.Color.White
         Me.txtBeringungen.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtBeringungen.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text_Einfach
+        Me.txtBeringungen.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBeringungen.Value = ""
         Me.txtBeringungen.ValueMember = ""
         '
@@ -1792,11 +1792,11 @@ Partial Class frmEditBeobachter
         Me.txtAnsprechberinger_OLD.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnsprechberinger_OLD.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnsprechberinger_OLD.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnsprechberinger_OLD.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Nothing
+        Me.txtAnsprechberinger_OLD.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnsprechberinger_OLD.ButtonTabStop = False
         Me.txtAnsprechberinger_OLD.ButtonToolTip = ""
         Me.txtAnsprechberinger_OLD.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnsprechberinger_OLD.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.And_Connection
+        Me.txtAnsprechberinger_OLD.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtAnsprechberinger_OLD.ContextMenuInt = Nothing
         Me.txtAnsprechberinger_OLD.DisplayMember = ""
         Me.txtAnsprechberinger_OLD.DisplayText = ""
@@ -1838,7 +1838,7 @@ Partial Class frmEditBeobachter
         Me.txtAnsprechberinger_OLD.TextColor = System.Drawing.Color.Black
         Me.txtAnsprechberinger_OLD.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnsprechberinger_OLD.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnsprechberinger_OLD.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text_Einfach
+        Me.txtAnsprechberinger_OLD.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnsprechberinger_OLD.Value = ""
         Me.txtAnsprechberinger_OLD.ValueMember = ""
         '
@@ -1850,11 +1850,11 @@ Partial Class frmEditBeobachter
         Me.txtWiederfunde.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtWiederfunde.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtWiederfunde.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtWiederfunde.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Nothing
+        Me.txtWiederfunde.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtWiederfunde.ButtonTabStop = False
         Me.txtWiederfunde.ButtonToolTip = ""
         Me.txtWiederfunde.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtWiederfunde.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.And_Connection
+        Me.txtWiederfunde.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtWiederfunde.ContextMenuInt = Nothing
         Me.txtWiederfunde.DisplayMember = ""
         Me.txtWiederfunde.DisplayText = ""
@@ -1897,7 +1897,7 @@ Partial Class frmEditBeobachter
         Me.txtWiederfunde.TextColor = System.Drawing.Color.Black
         Me.txtWiederfunde.TextReadOnlyBackColor = System.Drawing.Color.White
         Me.txtWiederfunde.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtWiederfunde.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text_Einfach
+        Me.txtWiederfunde.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtWiederfunde.Value = ""
         Me.txtWiederfunde.ValueMember = ""
         '
@@ -1927,11 +1927,11 @@ Partial Class frmEditBeobachter
         Me.txtBeringergemeinschaft_OLD.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBeringergemeinschaft_OLD.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBeringergemeinschaft_OLD.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBeringergemeinschaft_OLD.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Nothing
+        Me.txtBeringergemeinschaft_OLD.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtBeringergemeinschaft_OLD.ButtonTabStop = False
         Me.txtBeringergemeinschaft_OLD.ButtonToolTip = ""
         Me.txtBeringergemeinschaft_OLD.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBeringergemeinschaft_OLD.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.And_Connection
+        Me.txtBeringergemeinschaft_OLD.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtBeringergemeinschaft_OLD.ContextMenuInt = Nothing
         Me.txtBeringergemeinschaft_OLD.DisplayMember = ""
         Me.txtBeringergemeinschaft_OLD.DisplayText = ""
@@ -1973,7 +1973,7 @@ Partial Class frmEditBeobachter
         Me.txtBeringergemeinschaft_OLD.TextColor = System.Drawing.Color.Black
         Me.txtBeringergemeinschaft_OLD.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBeringergemeinschaft_OLD.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtBeringergemeinschaft_OLD.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text_Einfach
+        Me.txtBeringergemeinschaft_OLD.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBeringergemeinschaft_OLD.Value = ""
         Me.txtBeringergemeinschaft_OLD.ValueMember = ""
         '
@@ -2027,11 +2027,11 @@ Partial Class frmEditBeobachter
         Me.txtAdresseAlternativ.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAdresseAlternativ.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAdresseAlternativ.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAdresseAlternativ.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Nothing
+        Me.txtAdresseAlternativ.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAdresseAlternativ.ButtonTabStop = False
         Me.txtAdresseAlternativ.ButtonToolTip = ""
         Me.txtAdresseAlternativ.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAdresseAlternativ.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.And_Connection
+        Me.txtAdresseAlternativ.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtAdresseAlternativ.ContextMenuInt = Nothing
         Me.txtAdresseAlternativ.DisplayMember = ""
         Me.txtAdresseAlternativ.DisplayText = ""
@@ -2073,7 +2073,7 @@ Partial Class frmEditBeobachter
         Me.txtAdresseAlternativ.TextColor = System.Drawing.Color.Black
         Me.txtAdresseAlternativ.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAdresseAlternativ.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAdresseAlternativ.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text_Einfach
+        Me.txtAdresseAlternativ.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAdresseAlternativ.Value = ""
         Me.txtAdresseAlternativ.ValueMember = ""
         '
@@ -2085,11 +2085,11 @@ Partial Class frmEditBeobachter
         Me.txtZentrale.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtZentrale.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtZentrale.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtZentrale.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Nothing
+        Me.txtZentrale.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtZentrale.ButtonTabStop = False
         Me.txtZentrale.ButtonToolTip = ""
         Me.txtZentrale.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
-        Me.txtZentrale.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.And_Connection
+        Me.txtZentrale.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtZentrale.ContextMenuInt = Nothing
         Me.txtZentrale.DisplayMember = ""
         Me.txtZentrale.DisplayText = ""
@@ -2131,7 +2131,7 @@ Partial Class frmEditBeobachter
         Me.txtZentrale.TextColor = System.Drawing.Color.Black
         Me.txtZentrale.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtZentrale.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtZentrale.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text_Einfach
+        Me.txtZentrale.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtZentrale.Value = ""
         Me.txtZentrale.ValueMember = ""
         '
@@ -2144,7 +2144,7 @@ Partial Class frmEditBeobachter
         Me.txtAdressierung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtAdressierung.DataFilter = ""
         Me.txtAdressierung.DataTable = Nothing
-        Me.txtAdressierung.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Column
+        Me.txtAdressierung.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtAdressierung.DisplayMember = ""
         Me.txtAdressierung.ExcludeSearchColumns = CType(resources.GetObject("txtAdressierung.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtAdressierung.InfoText = ""
@@ -2189,7 +2189,7 @@ Partial Class frmEditBeobachter
         Me.txtAdressierung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAdressierung.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtAdressierung.Ticks = CType(0, Long)
-        Me.txtAdressierung.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.List
+        Me.txtAdressierung.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtAdressierung.Value = ""
         Me.txtAdressierung.ValueMember = ""
         Me.txtAdressierung.VisibleColumns = CType(resources.GetObject("txtAdressierung.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -2204,7 +2204,7 @@ Partial Class frmEditBeobachter
         Me.txtBeringerStatus.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtBeringerStatus.DataFilter = ""
         Me.txtBeringerStatus.DataTable = Nothing
-        Me.txtBeringerStatus.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Column
+        Me.txtBeringerStatus.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtBeringerStatus.DisplayMember = ""
         Me.txtBeringerStatus.ExcludeSearchColumns = CType(resources.GetObject("txtBeringerStatus.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtBeringerStatus.InfoText = ""
@@ -2249,7 +2249,7 @@ Partial Class frmEditBeobachter
         Me.txtBeringerStatus.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBeringerStatus.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtBeringerStatus.Ticks = CType(0, Long)
-        Me.txtBeringerStatus.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.List
+        Me.txtBeringerStatus.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtBeringerStatus.Value = ""
         Me.txtBeringerStatus.ValueMember = ""
         Me.txtBeringerStatus.VisibleColumns = CType(resources.GetObject("txtBeringerStatus.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -2264,7 +2264,7 @@ Partial Class frmEditBeobachter
         Me.txtAktivitaet.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtAktivitaet.DataFilter = ""
         Me.txtAktivitaet.DataTable = Nothing
-        Me.txtAktivitaet.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Column
+        Me.txtAktivitaet.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtAktivitaet.DisplayMember = ""
         Me.txtAktivitaet.ExcludeSearchColumns = CType(resources.GetObject("txtAktivitaet.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtAktivitaet.InfoText = ""
@@ -2309,7 +2309,7 @@ Partial Class frmEditBeobachter
         Me.txtAktivitaet.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAktivitaet.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtAktivitaet.Ticks = CType(0, Long)
-        Me.txtAktivitaet.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.List
+        Me.txtAktivitaet.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtAktivitaet.Value = ""
         Me.txtAktivitaet.ValueMember = ""
         Me.txtAktivitaet.VisibleColumns = CType(resources.GetObject("txtAktivitaet.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -2323,11 +2323,11 @@ Partial Class frmEditBeobachter
         Me.txtCodeBeringer.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtCodeBeringer.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtCodeBeringer.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtCodeBeringer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Nothing
+        Me.txtCodeBeringer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtCodeBeringer.ButtonTabStop = False
         Me.txtCodeBeringer.ButtonToolTip = ""
         Me.txtCodeBeringer.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtCodeBeringer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.And_Connection
+        Me.txtCodeBeringer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtCodeBeringer.ContextMenuInt = Nothing
         Me.txtCodeBeringer.DisplayMember = ""
         Me.txtCodeBeringer.DisplayText = ""
@@ -2369,7 +2369,7 @@ Partial Class frmEditBeobachter
         Me.txtCodeBeringer.TextColor = System.Drawing.Color.Black
         Me.txtCodeBeringer.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtCodeBeringer.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtCodeBeringer.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text_Einfach
+        Me.txtCodeBeringer.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtCodeBeringer.Value = ""
         Me.txtCodeBeringer.ValueMember = ""
         '
@@ -2382,7 +2382,7 @@ Partial Class frmEditBeobachter
         Me.txtVerweis.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtVerweis.DataFilter = ""
         Me.txtVerweis.DataTable = Nothing
-        Me.txtVerweis.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Column
+        Me.txtVerweis.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtVerweis.DisplayMember = ""
         Me.txtVerweis.ExcludeSearchColumns = CType(resources.GetObject("txtVerweis.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtVerweis.InfoText = ""
@@ -2427,7 +2427,7 @@ Partial Class frmEditBeobachter
         Me.txtVerweis.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtVerweis.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtVerweis.Ticks = CType(0, Long)
-        Me.txtVerweis.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.List
+        Me.txtVerweis.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtVerweis.Value = ""
         Me.txtVerweis.ValueMember = ""
         Me.txtVerweis.VisibleColumns = CType(resources.GetObject("txtVerweis.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -2442,7 +2442,7 @@ Partial Class frmEditBeobachter
         Me.txtMitteilung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtMitteilung.DataFilter = ""
         Me.txtMitteilung.DataTable = Nothing
-        Me.txtMitteilung.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Column
+        Me.txtMitteilung.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtMitteilung.DisplayMember = ""
         Me.txtMitteilung.ExcludeSearchColumns = CType(resources.GetObject("txtMitteilung.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtMitteilung.InfoText = ""
@@ -2487,7 +2487,7 @@ Partial Class frmEditBeobachter
         Me.txtMitteilung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtMitteilung.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtMitteilung.Ticks = CType(0, Long)
-        Me.txtMitteilung.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.List
+        Me.txtMitteilung.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtMitteilung.Value = ""
         Me.txtMitteilung.ValueMember = ""
         Me.txtMitteilung.VisibleColumns = CType(resources.GetObject("txtMitteilung.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -2502,11 +2502,11 @@ Partial Class frmEditBeobachter
         Me.txtSoftware.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtSoftware.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtSoftware.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtSoftware.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Nothing
+        Me.txtSoftware.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtSoftware.ButtonTabStop = False
         Me.txtSoftware.ButtonToolTip = ""
         Me.txtSoftware.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtSoftware.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.And_Connection
+        Me.txtSoftware.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtSoftware.ContextMenuInt = Nothing
         Me.txtSoftware.DisplayMember = ""
         Me.txtSoftware.DisplayText = ""
@@ -2548,7 +2548,7 @@ Partial Class frmEditBeobachter
         Me.txtSoftware.TextColor = System.Drawing.Color.Black
         Me.txtSoftware.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtSoftware.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtSoftware.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text_Einfach
+        Me.txtSoftware.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtSoftware.Value = ""
         Me.txtSoftware.ValueMember = ""
         '
@@ -2560,11 +2560,11 @@ Partial Class frmEditBeobachter
         Me.txtArten.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtArten.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtArten.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtArten.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Nothing
+        Me.txtArten.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtArten.ButtonTabStop = False
         Me.txtArten.ButtonToolTip = ""
         Me.txtArten.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtArten.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.And_Connection
+        Me.txtArten.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtArten.ContextMenuInt = Nothing
         Me.txtArten.DisplayMember = ""
         Me.txtArten.DisplayText = ""
@@ -2606,7 +2606,7 @@ Partial Class frmEditBeobachter
         Me.txtArten.TextColor = System.Drawing.Color.Black
         Me.txtArten.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtArten.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtArten.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text_Einfach
+        Me.txtArten.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtArten.Value = ""
         Me.txtArten.ValueMember = ""
         '

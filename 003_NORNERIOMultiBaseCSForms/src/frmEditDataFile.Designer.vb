@@ -98,12 +98,12 @@ Partial Class frmEditDataFile
         Me.txtWertText.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtWertText.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtWertText.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtWertText.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.EditImage
+        Me.txtWertText.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtWertText.ButtonImageUser = Nothing
         Me.txtWertText.ButtonTabStop = False
         Me.txtWertText.ButtonToolTip = ""
         Me.txtWertText.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtWertText.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Default
+        Me.txtWertText.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtWertText.ContextMenuInt = Nothing
         Me.txtWertText.DisplayMember = ""
         Me.txtWertText.DisplayText = ""
@@ -150,7 +150,7 @@ Partial Class frmEditDataFile
         Me.txtWertText.TextColor = System.Drawing.Color.Black
         Me.txtWertText.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtWertText.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtWertText.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtWertText.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtWertText.Value = ""
         Me.txtWertText.ValueMember = ""
         Me.txtWertText.Visible = False
@@ -164,7 +164,7 @@ Partial Class frmEditDataFile
         Me.txtWert.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtWert.DataFilter = ""
         Me.txtWert.DataTable = Nothing
-        Me.txtWert.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Default
+        Me.txtWert.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtWert.DisplayMember = ""
         Me.txtWert.ExcludeSearchColumns = CType(resources.GetObject("txtWert.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtWert.InfoText = ""
@@ -211,7 +211,7 @@ Partial Class frmEditDataFile
         Me.txtWert.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtWert.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtWert.Ticks = CType(0, Long)
-        Me.txtWert.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.ListInText
+        Me.txtWert.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtWert.Value = ""
         Me.txtWert.ValueMember = ""
         Me.txtWert.VisibleColumns = CType(resources.GetObject("txtWert.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -225,12 +225,12 @@ Partial Class frmEditDataFile
         Me.cboField.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboField.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboField.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboField.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.EditImage
+        Me.cboField.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.cboField.ButtonImageUser = Nothing
         Me.cboField.ButtonTabStop = False
         Me.cboField.ButtonToolTip = ""
         Me.cboField.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboField.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Default
+        Me.cboField.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboField.ContextMenuInt = Nothing
         Me.cboField.DisplayMember = ""
         Me.cboField.DisplayText = ""
@@ -277,7 +277,7 @@ Partial Class frmEditDataFile
         Me.cboField.TextColor = System.Drawing.Color.Black
         Me.cboField.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboField.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboField.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.cboField.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboField.Value = ""
         Me.cboField.ValueMember = ""
         '

@@ -189,15 +189,15 @@ Partial Public Class frmEditDataFile
 
         ' Only System_Admin, Admin and Konstrukteur get True. The result depends only on the
         ' user group.
-        If _App.User.UserGroup = BaseClasses.clsEnums.eUserGroup.System_Admin Then
+        If _App.User.UserGroup = BaseClasses.clsEnums.eUserGroup.DatenbankAdmin_4 Then
 
             Return True
 
-        ElseIf _App.User.UserGroup = BaseClasses.clsEnums.eUserGroup.Admin Then
+        ElseIf _App.User.UserGroup = BaseClasses.clsEnums.eUserGroup.Admin_3 Then
 
             Return True
 
-        ElseIf _App.User.UserGroup = BaseClasses.clsEnums.eUserGroup.Konstrukteur Then
+        ElseIf _App.User.UserGroup = BaseClasses.clsEnums.eUserGroup.DatenbankAdmin_4 Then
 
             Return True
 
@@ -227,7 +227,7 @@ Partial Public Class frmEditDataFile
             Case BaseClasses.clsEnums.eEditDataFieldFile.Auftragnehmer
                 Return "Auftragnehmer"
 
-            Case BaseClasses.clsEnums.eEditDataFieldFile.Motivbeschreibung
+            Case BaseClasses.clsEnums.eEditDataFieldFile.MotivInfo
                 Return "Motivbeschreibung"
 
             Case BaseClasses.clsEnums.eEditDataFieldFile.Motiv
@@ -318,7 +318,7 @@ Partial Public Class frmEditDataFile
 
                 txtWertText.Value = ""
 
-                txtWertText.Type = Standard.Controls.Eingabe.eType.String
+                txtWertText.Type = Standard.Controls.Eingabe.eType.Textbox
 
                 txtWertText.Value = ""
                 txtWertText.Visible = True
@@ -334,7 +334,7 @@ Partial Public Class frmEditDataFile
             Select Case CInt(cboField.Value)
                 Case BaseClasses.clsEnums.eEditDataFieldFile.Copyright, BaseClasses.clsEnums.eEditDataFieldFile.Autor, _
                     BaseClasses.clsEnums.eEditDataFieldFile.AutorOeffentlich, BaseClasses.clsEnums.eEditDataFieldFile.Auftragnehmer, _
-                    BaseClasses.clsEnums.eEditDataFieldFile.Motivbeschreibung
+                    BaseClasses.clsEnums.eEditDataFieldFile.MotivInfo
 
                     txtWertText.Visible = True
                     txtWertText.IsButtonVisible = False
@@ -342,7 +342,7 @@ Partial Public Class frmEditDataFile
 
                     txtWertText.IsReadOnly = False
 
-                    txtWertText.Type = Standard.Controls.Eingabe.eType.String
+                    txtWertText.Type = Standard.Controls.Eingabe.eType.Textbox
 
                     txtWertText.Clear()
 
@@ -377,11 +377,11 @@ Partial Public Class frmEditDataFile
                     col_IDs_File.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Motiv))
 
                     With txtWert
-                        .Type = Standard.Controls.FilterTextBox.eType.List
+                        .Type = Standard.Controls.FilterTextBox.eType.DropDownList
 
                         .OwnerForm = Me.ParentForm
 
-                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Motiv, True, 0, BaseClasses.clsEnums.eAddInType.None, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Motiv), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Motiv), col_IDs_File)
+                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Motiv, True, 0, BaseClasses.clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Motiv), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Motiv), col_IDs_File)
 
                         .IsShowAllIfOnlyOneLeft = True
                     End With
@@ -398,11 +398,11 @@ Partial Public Class frmEditDataFile
                     col_IDs_File.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Freigabe))
 
                     With txtWert
-                        .Type = Standard.Controls.FilterTextBox.eType.List
+                        .Type = Standard.Controls.FilterTextBox.eType.DropDownList
 
                         .OwnerForm = Me.ParentForm
 
-                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Freigabe, True, 0, BaseClasses.clsEnums.eAddInType.None, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Freigabe), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Freigabe), col_IDs_File)
+                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Freigabe, True, 0, BaseClasses.clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Freigabe), _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Freigabe), col_IDs_File)
 
                         .IsShowAllIfOnlyOneLeft = True
                     End With
@@ -577,7 +577,7 @@ Partial Public Class frmEditDataFile
                 If Value.Trim = "0" Then
                     strSQL = "UPDATE tblFiles SET ID_Freigabe=0, Date_Changed=" & DateChanged & " WHERE GUID_File IN (" & GUIDs & ")"
                 Else
-                    strSQL = "UPDATE tblFiles SET ID_Freigabe=" & Standard.Components.clsGlobalFunctions.FormatValue(Value, False, True, "", Standard.BaseClasses.Enums.eDBMS.Access, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_File IN (" & GUIDs & ")"
+                    strSQL = "UPDATE tblFiles SET ID_Freigabe=" & Standard.Components.clsGlobalFunctions.FormatValue(Value, False, True, "", Standard.BaseClasses.Enums.eDBMS.eAccess, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_File IN (" & GUIDs & ")"
                 End If
 
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, strSQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
@@ -588,7 +588,7 @@ Partial Public Class frmEditDataFile
                 If Value.Trim = "0" Then
                     strSQL = "UPDATE tblFiles SET ID_Motiv=0, Date_Changed=" & DateChanged & " WHERE GUID_File IN (" & GUIDs & ")"
                 Else
-                    strSQL = "UPDATE tblFiles SET ID_Motiv=" & Standard.Components.clsGlobalFunctions.FormatValue(Value, False, True, "", Standard.BaseClasses.Enums.eDBMS.Access, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_File IN (" & GUIDs & ")"
+                    strSQL = "UPDATE tblFiles SET ID_Motiv=" & Standard.Components.clsGlobalFunctions.FormatValue(Value, False, True, "", Standard.BaseClasses.Enums.eDBMS.eAccess, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_File IN (" & GUIDs & ")"
                 End If
 
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, strSQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
@@ -599,7 +599,7 @@ Partial Public Class frmEditDataFile
                     ' an empty string.
                     strSQL = "UPDATE tblFiles SET Copyright=NULL, Date_Changed=" & DateChanged & " WHERE GUID_File IN (" & GUIDs & ")"
                 Else
-                    strSQL = "UPDATE tblFiles SET Copyright=" & Standard.Components.clsGlobalFunctions.FormatValue(Value, True, True, "", Standard.BaseClasses.Enums.eDBMS.Access, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_File IN (" & GUIDs & ")"
+                    strSQL = "UPDATE tblFiles SET Copyright=" & Standard.Components.clsGlobalFunctions.FormatValue(Value, True, True, "", Standard.BaseClasses.Enums.eDBMS.eAccess, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_File IN (" & GUIDs & ")"
                 End If
 
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, strSQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
@@ -608,7 +608,7 @@ Partial Public Class frmEditDataFile
                 If Value.Trim = "" Then
                     strSQL = "UPDATE tblFiles SET Autor=NULL, Date_Changed=" & DateChanged & " WHERE GUID_File IN (" & GUIDs & ")"
                 Else
-                    strSQL = "UPDATE tblFiles SET Autor=" & Standard.Components.clsGlobalFunctions.FormatValue(Value, True, True, "", Standard.BaseClasses.Enums.eDBMS.Access, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_File IN (" & GUIDs & ")"
+                    strSQL = "UPDATE tblFiles SET Autor=" & Standard.Components.clsGlobalFunctions.FormatValue(Value, True, True, "", Standard.BaseClasses.Enums.eDBMS.eAccess, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_File IN (" & GUIDs & ")"
                 End If
 
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, strSQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
@@ -617,7 +617,7 @@ Partial Public Class frmEditDataFile
                 If Value.Trim = "" Then
                     strSQL = "UPDATE tblFiles SET AutorOeffentlich=NULL, Date_Changed=" & DateChanged & " WHERE GUID_File IN (" & GUIDs & ")"
                 Else
-                    strSQL = "UPDATE tblFiles SET AutorOeffentlich=" & Standard.Components.clsGlobalFunctions.FormatValue(Value, True, True, "", Standard.BaseClasses.Enums.eDBMS.Access, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_File IN (" & GUIDs & ")"
+                    strSQL = "UPDATE tblFiles SET AutorOeffentlich=" & Standard.Components.clsGlobalFunctions.FormatValue(Value, True, True, "", Standard.BaseClasses.Enums.eDBMS.eAccess, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_File IN (" & GUIDs & ")"
                 End If
 
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, strSQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
@@ -626,18 +626,18 @@ Partial Public Class frmEditDataFile
                 If Value.Trim = "" Then
                     strSQL = "UPDATE tblFiles SET Auftragnehmer=NULL, Date_Changed=" & DateChanged & " WHERE GUID_File IN (" & GUIDs & ")"
                 Else
-                    strSQL = "UPDATE tblFiles SET Auftragnehmer=" & Standard.Components.clsGlobalFunctions.FormatValue(Value, True, True, "", Standard.BaseClasses.Enums.eDBMS.Access, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_File IN (" & GUIDs & ")"
+                    strSQL = "UPDATE tblFiles SET Auftragnehmer=" & Standard.Components.clsGlobalFunctions.FormatValue(Value, True, True, "", Standard.BaseClasses.Enums.eDBMS.eAccess, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_File IN (" & GUIDs & ")"
                 End If
 
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, strSQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
 
-            Case BaseClasses.clsEnums.eEditDataFieldFile.Motivbeschreibung
+            Case BaseClasses.clsEnums.eEditDataFieldFile.MotivInfo
                 If Value.Trim = "" Then
                     ' Motivbeschreibung is stored in the column Motiv; the Motiv selection
                     ' goes to ID_Motiv.
                     strSQL = "UPDATE tblFiles SET Motiv=NULL, Date_Changed=" & DateChanged & " WHERE GUID_File IN (" & GUIDs & ")"
                 Else
-                    strSQL = "UPDATE tblFiles SET Motiv=" & Standard.Components.clsGlobalFunctions.FormatValue(Value, True, True, "", Standard.BaseClasses.Enums.eDBMS.Access, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_File IN (" & GUIDs & ")"
+                    strSQL = "UPDATE tblFiles SET Motiv=" & Standard.Components.clsGlobalFunctions.FormatValue(Value, True, True, "", Standard.BaseClasses.Enums.eDBMS.eAccess, False, False, False) & ", Date_Changed=" & DateChanged & " WHERE GUID_File IN (" & GUIDs & ")"
                 End If
 
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, strSQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
@@ -690,7 +690,7 @@ Partial Public Class frmEditDataFile
                 Select Case nEditDataField
                     Case BaseClasses.clsEnums.eEditDataFieldFile.Copyright, BaseClasses.clsEnums.eEditDataFieldFile.Autor, _
                         BaseClasses.clsEnums.eEditDataFieldFile.AutorOeffentlich, BaseClasses.clsEnums.eEditDataFieldFile.Auftragnehmer, _
-                        BaseClasses.clsEnums.eEditDataFieldFile.Motivbeschreibung
+                        BaseClasses.clsEnums.eEditDataFieldFile.MotivInfo
                         strValue = txtWertText.Value
                         ' If the user declines clearing, the function returns its default
                         ' False. The OK handler then keeps the dialog open, and Finally
@@ -825,7 +825,7 @@ Partial Public Class frmEditDataFile
 
         ' This relies on the numeric order of eUserGroup: every group below Konstrukteur is
         ' refused. The form closes before FillFields runs.
-        If _App.User.UserGroup < BaseClasses.clsEnums.eUserGroup.Konstrukteur Then
+        If _App.User.UserGroup < BaseClasses.clsEnums.eUserGroup.DatenbankAdmin_4 Then
             MessageBox.Show("Sie besitzen keine Berechtigung für diese Aktion.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Me.Close()
             Exit Sub

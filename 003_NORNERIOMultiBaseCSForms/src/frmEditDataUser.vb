@@ -165,7 +165,7 @@ Public Class frmEditDataUser
 
         Select Case Field
             Case Else
-                If _App.User.UserGroup = clsEnums.eUserGroup.Admin Then
+                If _App.User.UserGroup = clsEnums.eUserGroup.Admin_3 Then
                     Return True
                 Else
                     Return False
@@ -179,22 +179,22 @@ Public Class frmEditDataUser
         Select Case Field
             Case clsEnums.eEditDataFieldUser.Abteilung : Return "Abteilung"
             Case clsEnums.eEditDataFieldUser.BenutzerGruppe : Return "Benutzergruppe"
-            Case clsEnums.eEditDataFieldUser.ListenBegrenzung : Return "Listenbegrenzung"
-            Case clsEnums.eEditDataFieldUser.BenutzerSQL : Return "Benutzer SQL-Filter"
-            Case clsEnums.eEditDataFieldUser.RESTRICTION_DisableBenutzerSQLFilter : Return "R: Benutzer SQL-Filter deaktivieren"
-            Case clsEnums.eEditDataFieldUser.RESTRICTION_DisableHerausgabe : Return "R: Herausgabe deaktivieren"
-            Case clsEnums.eEditDataFieldUser.RESTRICTION_SQLSelect : Return "R: SQL-SELECT gestatten"
-            Case clsEnums.eEditDataFieldUser.RESTRICTION_SQLUpdate : Return "R: SQL-UPDATE gestatten"
-            Case clsEnums.eEditDataFieldUser.RESTRICTION_EditKorrekturItems : Return "R: Alle Korrekturelemente bearbeiten"
-            Case clsEnums.eEditDataFieldUser.RESTRICTION_Export : Return "R: Export gestatten"
-            Case clsEnums.eEditDataFieldUser.RESTRICTION_ExportMBCS : Return "R: Export gestatten (MBCS)"
-            Case clsEnums.eEditDataFieldUser.RESTRICTION_FFHMonitoring : Return "R: FFH-Monitoring gestatten"
-            Case clsEnums.eEditDataFieldUser.RESTRICTION_Import : Return "R: Import gestatten"
-            Case clsEnums.eEditDataFieldUser.RESTRICTION_NoFalse : Return "R: Keine »Falschen« anzeigen"
-            Case clsEnums.eEditDataFieldUser.RESTRICTION_NoIntern : Return "R: Keine »Internen« anzeigen"
-            Case clsEnums.eEditDataFieldUser.RESTRICTION_OnlyProtect : Return "R: Nur geschützte Arten anzeigen"
-            Case clsEnums.eEditDataFieldUser.UseHerkunft : Return "Herkünfte: Modus"
-            Case clsEnums.eEditDataFieldUser.Flag_Service : Return "Synchronisation"
+            Case clsEnums.eEditDataFieldUser.MaxCountListe : Return "Listenbegrenzung"
+            Case clsEnums.eEditDataFieldUser.UserSQL : Return "Benutzer SQL-Filter"
+            Case clsEnums.eEditDataFieldUser.AllowDeactivateUserSQL : Return "R: Benutzer SQL-Filter deaktivieren"
+            Case clsEnums.eEditDataFieldUser.AllowDeactivateHerausgabe : Return "R: Herausgabe deaktivieren"
+            Case clsEnums.eEditDataFieldUser.AllowSQLSelect : Return "R: SQL-SELECT gestatten"
+            Case clsEnums.eEditDataFieldUser.AllowSQLUpdate : Return "R: SQL-UPDATE gestatten"
+            Case clsEnums.eEditDataFieldUser.AllowEditKorrekturItems : Return "R: Alle Korrekturelemente bearbeiten"
+            Case clsEnums.eEditDataFieldUser.AllowExport : Return "R: Export gestatten"
+            Case clsEnums.eEditDataFieldUser.AllowExportMBCS : Return "R: Export gestatten (MBCS)"
+            Case clsEnums.eEditDataFieldUser.AllowFFHMonitoring : Return "R: FFH-Monitoring gestatten"
+            Case clsEnums.eEditDataFieldUser.AllowImport : Return "R: Import gestatten"
+            Case clsEnums.eEditDataFieldUser.ShowNoFalse : Return "R: Keine »Falschen« anzeigen"
+            Case clsEnums.eEditDataFieldUser.ShowNoIntern : Return "R: Keine »Internen« anzeigen"
+            Case clsEnums.eEditDataFieldUser.ShowOnlyProtected : Return "R: Nur geschützte Arten anzeigen"
+            Case clsEnums.eEditDataFieldUser.UseHerkuenfte : Return "Herkünfte: Modus"
+            Case clsEnums.eEditDataFieldUser.Synchronisation : Return "Synchronisation"
             Case clsEnums.eEditDataFieldUser.NONE : Return "- Feld auswählen -"
             Case Else : Return ""
         End Select
@@ -258,7 +258,7 @@ Public Class frmEditDataUser
             ' cursor.
             If cboField.Value < 1 OrElse _App.Database.OLEDBConnection Is Nothing OrElse Me.GUID_User_SQL = "" Then
                 txtWertText.Value = ""
-                txtWertText.Type = Eingabe.eType.String
+                txtWertText.Type = Eingabe.eType.Textbox
                 txtWertText.Value = ""
 
                 txtWertText.Visible = True
@@ -273,15 +273,15 @@ Public Class frmEditDataUser
             ' below fills the list data for the list-based fields.
             Select Case CType(cboField.Value, clsEnums.eEditDataFieldUser)
                 Case clsEnums.eEditDataFieldUser.Abteilung,
-                        clsEnums.eEditDataFieldUser.BenutzerSQL
+                        clsEnums.eEditDataFieldUser.UserSQL
                     txtWertText.Visible = True
                     txtWertText.IsButtonVisible = False
                     txtWert.Visible = False
                     txtWertText.IsReadOnly = False
-                    txtWertText.Type = Eingabe.eType.String
+                    txtWertText.Type = Eingabe.eType.Textbox
                     txtWertText.Clear()
 
-                Case clsEnums.eEditDataFieldUser.ListenBegrenzung
+                Case clsEnums.eEditDataFieldUser.MaxCountListe
                     txtWertText.Visible = True
                     txtWertText.IsButtonVisible = False
                     txtWert.Visible = False
@@ -289,7 +289,7 @@ Public Class frmEditDataUser
                     ' Sorting is off so the limits keep numeric order. A text sort would place
                     ' "10.000" before "2.000".
                     txtWertText.IsSorted = False
-                    txtWertText.Type = Eingabe.eType.List
+                    txtWertText.Type = Eingabe.eType.DropDownList
                     txtWertText.Clear()
                     txtWertText.AddItem(0, "- keine Auswahl -")
                     txtWertText.AddItem(100, "100")
@@ -303,25 +303,25 @@ Public Class frmEditDataUser
                     txtWertText.Value = 0
 
                 Case clsEnums.eEditDataFieldUser.BenutzerGruppe,
-                        clsEnums.eEditDataFieldUser.UseHerkunft
+                        clsEnums.eEditDataFieldUser.UseHerkuenfte
                     txtWertText.Visible = False
                     txtWert.Visible = True
                     txtWert.IsReadOnly = False
                     txtWert.IsSorted = False
 
-                Case clsEnums.eEditDataFieldUser.RESTRICTION_SQLSelect,
-                        clsEnums.eEditDataFieldUser.RESTRICTION_SQLUpdate,
-                        clsEnums.eEditDataFieldUser.RESTRICTION_DisableBenutzerSQLFilter,
-                        clsEnums.eEditDataFieldUser.RESTRICTION_DisableHerausgabe,
-                        clsEnums.eEditDataFieldUser.RESTRICTION_EditKorrekturItems,
-                        clsEnums.eEditDataFieldUser.RESTRICTION_Export,
-                        clsEnums.eEditDataFieldUser.RESTRICTION_Import,
-                        clsEnums.eEditDataFieldUser.RESTRICTION_FFHMonitoring,
-                        clsEnums.eEditDataFieldUser.RESTRICTION_NoFalse,
-                        clsEnums.eEditDataFieldUser.RESTRICTION_NoIntern,
-                        clsEnums.eEditDataFieldUser.RESTRICTION_OnlyProtect,
-                        clsEnums.eEditDataFieldUser.Flag_Service,
-                        clsEnums.eEditDataFieldUser.RESTRICTION_ExportMBCS
+                Case clsEnums.eEditDataFieldUser.AllowSQLSelect,
+                        clsEnums.eEditDataFieldUser.AllowSQLUpdate,
+                        clsEnums.eEditDataFieldUser.AllowDeactivateUserSQL,
+                        clsEnums.eEditDataFieldUser.AllowDeactivateHerausgabe,
+                        clsEnums.eEditDataFieldUser.AllowEditKorrekturItems,
+                        clsEnums.eEditDataFieldUser.AllowExport,
+                        clsEnums.eEditDataFieldUser.AllowImport,
+                        clsEnums.eEditDataFieldUser.AllowFFHMonitoring,
+                        clsEnums.eEditDataFieldUser.ShowNoFalse,
+                        clsEnums.eEditDataFieldUser.ShowNoIntern,
+                        clsEnums.eEditDataFieldUser.ShowOnlyProtected,
+                        clsEnums.eEditDataFieldUser.Synchronisation,
+                        clsEnums.eEditDataFieldUser.AllowExportMBCS
                     txtWertText.Visible = False
                     txtWert.Visible = True
                     txtWert.IsReadOnly = False
@@ -341,68 +341,68 @@ Public Class frmEditDataUser
                     mGUIDs.Clear()
                     ' The list passed to AddDataTable holds only the display-member column name of
                     ' the dataset.
-                    mGUIDs.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.EndUser_BenutzerGruppe))
+                    mGUIDs.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Benutzergruppe))
 
                     With txtWert
-                        .Type = FilterTextBox.eType.DoubleList
+                        .Type = FilterTextBox.eType.DropDownList
                         .OwnerForm = Me.ParentForm
-                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.EndUser_BenutzerGruppe, True), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.EndUser_BenutzerGruppe), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.EndUser_BenutzerGruppe), mGUIDs)
+                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Benutzergruppe, True), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Benutzergruppe), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Benutzergruppe), mGUIDs)
                         .IsShowAllIfOnlyOneLeft = True
                     End With
                     txtWert.Refresh()
 
                     txtWert.Value = mWert
 
-                Case clsEnums.eEditDataFieldUser.Flag_Service
+                Case clsEnums.eEditDataFieldUser.Synchronisation
                     If mWert.Trim() = "" Then mWert = "0"
 
                     mGUIDs.Clear()
-                    mGUIDs.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.JaNeinUnbestimmt_ZahlNurPlusMinus))
+                    mGUIDs.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Synchronisation))
                     With txtWert
-                        .Type = FilterTextBox.eType.DoubleList
+                        .Type = FilterTextBox.eType.DropDownList
                         .OwnerForm = Me.ParentForm
-                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.JaNeinUnbestimmt_ZahlNurPlusMinus, True), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.JaNeinUnbestimmt_ZahlNurPlusMinus), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.JaNeinUnbestimmt_ZahlNurPlusMinus), mGUIDs)
+                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Synchronisation, True), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Synchronisation), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Synchronisation), mGUIDs)
                         .IsShowAllIfOnlyOneLeft = True
                     End With
                     txtWert.Refresh()
 
                     txtWert.Value = mWert
 
-                Case clsEnums.eEditDataFieldUser.UseHerkunft
+                Case clsEnums.eEditDataFieldUser.UseHerkuenfte
                     If mWert.Trim() = "" Then mWert = "0"
 
                     mGUIDs.Clear()
-                    mGUIDs.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.HerkuenfteModus))
+                    mGUIDs.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Benutzer_UseHerkuenfte))
                     With txtWert
-                        .Type = FilterTextBox.eType.DoubleList
+                        .Type = FilterTextBox.eType.DropDownList
                         .OwnerForm = Me.ParentForm
-                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.HerkuenfteModus, True), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.HerkuenfteModus), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.HerkuenfteModus), mGUIDs)
+                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Benutzer_UseHerkuenfte, True), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Benutzer_UseHerkuenfte), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Benutzer_UseHerkuenfte), mGUIDs)
                         .IsShowAllIfOnlyOneLeft = True
                     End With
                     txtWert.Refresh()
 
                     txtWert.Value = mWert
 
-                Case clsEnums.eEditDataFieldUser.RESTRICTION_DisableBenutzerSQLFilter,
-                        clsEnums.eEditDataFieldUser.RESTRICTION_DisableHerausgabe,
-                        clsEnums.eEditDataFieldUser.RESTRICTION_SQLSelect,
-                        clsEnums.eEditDataFieldUser.RESTRICTION_SQLUpdate,
-                        clsEnums.eEditDataFieldUser.RESTRICTION_EditKorrekturItems,
-                        clsEnums.eEditDataFieldUser.RESTRICTION_Export,
-                        clsEnums.eEditDataFieldUser.RESTRICTION_ExportMBCS,
-                        clsEnums.eEditDataFieldUser.RESTRICTION_FFHMonitoring,
-                        clsEnums.eEditDataFieldUser.RESTRICTION_Import,
-                        clsEnums.eEditDataFieldUser.RESTRICTION_NoFalse,
-                        clsEnums.eEditDataFieldUser.RESTRICTION_NoIntern,
-                        clsEnums.eEditDataFieldUser.RESTRICTION_OnlyProtect
+                Case clsEnums.eEditDataFieldUser.AllowDeactivateUserSQL,
+                        clsEnums.eEditDataFieldUser.AllowDeactivateHerausgabe,
+                        clsEnums.eEditDataFieldUser.AllowSQLSelect,
+                        clsEnums.eEditDataFieldUser.AllowSQLUpdate,
+                        clsEnums.eEditDataFieldUser.AllowEditKorrekturItems,
+                        clsEnums.eEditDataFieldUser.AllowExport,
+                        clsEnums.eEditDataFieldUser.AllowExportMBCS,
+                        clsEnums.eEditDataFieldUser.AllowFFHMonitoring,
+                        clsEnums.eEditDataFieldUser.AllowImport,
+                        clsEnums.eEditDataFieldUser.ShowNoFalse,
+                        clsEnums.eEditDataFieldUser.ShowNoIntern,
+                        clsEnums.eEditDataFieldUser.ShowOnlyProtected
                     If mWert.Trim() = "" Then mWert = "0"
 
                     mGUIDs.Clear()
-                    mGUIDs.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.JaNeinUnbestimmt))
+                    mGUIDs.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.JaNein))
                     With txtWert
-                        .Type = FilterTextBox.eType.DoubleList
+                        .Type = FilterTextBox.eType.DropDownList
                         .OwnerForm = Me.ParentForm
-                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.JaNeinUnbestimmt, True), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.JaNeinUnbestimmt), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.JaNeinUnbestimmt), mGUIDs)
+                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.JaNein, True), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.JaNein), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.JaNein), mGUIDs)
                         .IsShowAllIfOnlyOneLeft = True
                     End With
                     txtWert.Refresh()
@@ -540,7 +540,7 @@ Public Class frmEditDataUser
 
         ' Fields not listed here, NONE among them, write nothing.
         Select Case CType(nEditDataField, clsEnums.eEditDataFieldUser)
-            Case clsEnums.eEditDataFieldUser.Flag_Service
+            Case clsEnums.eEditDataFieldUser.Synchronisation
                 ' A non-numeric value writes nothing for this chunk, and no message is shown.
                 If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Value) = False Then
                     Exit Sub
@@ -558,17 +558,17 @@ Public Class frmEditDataUser
                 If Value.Trim() = "" Then
                     mSQL = "UPDATE tblUser SET Abteilung=NULL, Date_Changed=" & DateChanged & " WHERE GUID_User IN (" & GUIDs & ")"
                 Else
-                    mSQL = "UPDATE tblUser SET Abteilung=" & clsGlobalFunctions.FormatValue(Value, True, True, DBMS:=NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLServer) & ", Date_Changed=" & DateChanged & " WHERE GUID_User IN (" & GUIDs & ")"
+                    mSQL = "UPDATE tblUser SET Abteilung=" & clsGlobalFunctions.FormatValue(Value, True, True, DBMS:=NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer) & ", Date_Changed=" & DateChanged & " WHERE GUID_User IN (" & GUIDs & ")"
                 End If
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, mSQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
-            Case clsEnums.eEditDataFieldUser.BenutzerSQL
+            Case clsEnums.eEditDataFieldUser.UserSQL
                 If Value.Trim() = "" Then
                     mSQL = "UPDATE tblUser SET UserSQL=NULL, Date_Changed=" & DateChanged & " WHERE GUID_User IN (" & GUIDs & ")"
                 Else
-                    mSQL = "UPDATE tblUser SET UserSQL=" & clsGlobalFunctions.FormatValue(Value, True, True, DBMS:=NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLServer) & ", Date_Changed=" & DateChanged & " WHERE GUID_User IN (" & GUIDs & ")"
+                    mSQL = "UPDATE tblUser SET UserSQL=" & clsGlobalFunctions.FormatValue(Value, True, True, DBMS:=NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer) & ", Date_Changed=" & DateChanged & " WHERE GUID_User IN (" & GUIDs & ")"
                 End If
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, mSQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
-            Case clsEnums.eEditDataFieldUser.ListenBegrenzung
+            Case clsEnums.eEditDataFieldUser.MaxCountListe
                 ' The binary column and Date_Changed are written by two separate calls. Both calls
                 ' pass the same Database transaction object.
                 _App.NetObjects.Access.UpdateTableBinaryItem(Application.Database.OLEDBConnection, "tblUser", "MaxListe", clsGlobalFunctions.TextStringToByteArray(Value), "GUID_User IN (" & GUIDs & ")", Transaction:=Application.Database.OLEDBTransaction)
@@ -582,55 +582,55 @@ Public Class frmEditDataUser
                 mSQL = "UPDATE tblUser SET Date_Changed=" & DateChanged & " WHERE GUID_User IN (" & GUIDs & ") AND NOT GUID_User=" & clsGlobalFunctions.FormatGUID(_App.User.GUID_User, _App.Database.OLEDBConnection, ",")
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, mSQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
 
-            Case clsEnums.eEditDataFieldUser.RESTRICTION_DisableBenutzerSQLFilter
+            Case clsEnums.eEditDataFieldUser.AllowDeactivateUserSQL
                 _App.NetObjects.Access.UpdateTableBinaryItem(Application.Database.OLEDBConnection, "tblUser", "DisableUserSQL", clsGlobalFunctions.TextStringToByteArray(Value), "GUID_User IN (" & GUIDs & ")", Transaction:=Application.Database.OLEDBTransaction)
                 mSQL = "UPDATE tblUser SET Date_Changed=" & DateChanged & " WHERE GUID_User IN (" & GUIDs & ")"
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, mSQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
-            Case clsEnums.eEditDataFieldUser.RESTRICTION_DisableHerausgabe
+            Case clsEnums.eEditDataFieldUser.AllowDeactivateHerausgabe
                 _App.NetObjects.Access.UpdateTableBinaryItem(Application.Database.OLEDBConnection, "tblUser", "DisableHerausgabe", clsGlobalFunctions.TextStringToByteArray(Value), "GUID_User IN (" & GUIDs & ")", Transaction:=Application.Database.OLEDBTransaction)
                 mSQL = "UPDATE tblUser SET Date_Changed=" & DateChanged & " WHERE GUID_User IN (" & GUIDs & ")"
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, mSQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
-            Case clsEnums.eEditDataFieldUser.RESTRICTION_SQLSelect
+            Case clsEnums.eEditDataFieldUser.AllowSQLSelect
                 _App.NetObjects.Access.UpdateTableBinaryItem(Application.Database.OLEDBConnection, "tblUser", "SQLSelect", clsGlobalFunctions.TextStringToByteArray(Value), "GUID_User IN (" & GUIDs & ")", Transaction:=Application.Database.OLEDBTransaction)
                 mSQL = "UPDATE tblUser SET Date_Changed=" & DateChanged & " WHERE GUID_User IN (" & GUIDs & ")"
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, mSQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
-            Case clsEnums.eEditDataFieldUser.RESTRICTION_SQLUpdate
+            Case clsEnums.eEditDataFieldUser.AllowSQLUpdate
                 _App.NetObjects.Access.UpdateTableBinaryItem(Application.Database.OLEDBConnection, "tblUser", "SQLUpdate", clsGlobalFunctions.TextStringToByteArray(Value), "GUID_User IN (" & GUIDs & ")", Transaction:=Application.Database.OLEDBTransaction)
                 mSQL = "UPDATE tblUser SET Date_Changed=" & DateChanged & " WHERE GUID_User IN (" & GUIDs & ")"
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, mSQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
-            Case clsEnums.eEditDataFieldUser.RESTRICTION_Export
+            Case clsEnums.eEditDataFieldUser.AllowExport
                 _App.NetObjects.Access.UpdateTableBinaryItem(Application.Database.OLEDBConnection, "tblUser", "Export", clsGlobalFunctions.TextStringToByteArray(Value), "GUID_User IN (" & GUIDs & ")", Transaction:=Application.Database.OLEDBTransaction)
                 mSQL = "UPDATE tblUser SET Date_Changed=" & DateChanged & " WHERE GUID_User IN (" & GUIDs & ")"
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, mSQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
-            Case clsEnums.eEditDataFieldUser.RESTRICTION_ExportMBCS
+            Case clsEnums.eEditDataFieldUser.AllowExportMBCS
                 _App.NetObjects.Access.UpdateTableBinaryItem(Application.Database.OLEDBConnection, "tblUser", "ExportMBCS", clsGlobalFunctions.TextStringToByteArray(Value), "GUID_User IN (" & GUIDs & ")", Transaction:=Application.Database.OLEDBTransaction)
                 mSQL = "UPDATE tblUser SET Date_Changed=" & DateChanged & " WHERE GUID_User IN (" & GUIDs & ")"
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, mSQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
-            Case clsEnums.eEditDataFieldUser.RESTRICTION_Import
+            Case clsEnums.eEditDataFieldUser.AllowImport
                 _App.NetObjects.Access.UpdateTableBinaryItem(Application.Database.OLEDBConnection, "tblUser", "Import", clsGlobalFunctions.TextStringToByteArray(Value), "GUID_User IN (" & GUIDs & ")", Transaction:=Application.Database.OLEDBTransaction)
                 mSQL = "UPDATE tblUser SET Date_Changed=" & DateChanged & " WHERE GUID_User IN (" & GUIDs & ")"
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, mSQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
-            Case clsEnums.eEditDataFieldUser.RESTRICTION_EditKorrekturItems
+            Case clsEnums.eEditDataFieldUser.AllowEditKorrekturItems
                 _App.NetObjects.Access.UpdateTableBinaryItem(Application.Database.OLEDBConnection, "tblUser", "EditKorrekturItems", clsGlobalFunctions.TextStringToByteArray(Value), "GUID_User IN (" & GUIDs & ")", Transaction:=Application.Database.OLEDBTransaction)
                 mSQL = "UPDATE tblUser SET Date_Changed=" & DateChanged & " WHERE GUID_User IN (" & GUIDs & ")"
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, mSQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
-            Case clsEnums.eEditDataFieldUser.RESTRICTION_FFHMonitoring
+            Case clsEnums.eEditDataFieldUser.AllowFFHMonitoring
                 _App.NetObjects.Access.UpdateTableBinaryItem(Application.Database.OLEDBConnection, "tblUser", "FFHMonitoring", clsGlobalFunctions.TextStringToByteArray(Value), "GUID_User IN (" & GUIDs & ")", Transaction:=Application.Database.OLEDBTransaction)
                 mSQL = "UPDATE tblUser SET Date_Changed=" & DateChanged & " WHERE GUID_User IN (" & GUIDs & ")"
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, mSQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
-            Case clsEnums.eEditDataFieldUser.RESTRICTION_NoFalse
+            Case clsEnums.eEditDataFieldUser.ShowNoFalse
                 _App.NetObjects.Access.UpdateTableBinaryItem(Application.Database.OLEDBConnection, "tblUser", "NoFalse", clsGlobalFunctions.TextStringToByteArray(Value), "GUID_User IN (" & GUIDs & ")", Transaction:=Application.Database.OLEDBTransaction)
                 mSQL = "UPDATE tblUser SET Date_Changed=" & DateChanged & " WHERE GUID_User IN (" & GUIDs & ")"
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, mSQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
-            Case clsEnums.eEditDataFieldUser.RESTRICTION_NoIntern
+            Case clsEnums.eEditDataFieldUser.ShowNoIntern
                 _App.NetObjects.Access.UpdateTableBinaryItem(Application.Database.OLEDBConnection, "tblUser", "NoIntern", clsGlobalFunctions.TextStringToByteArray(Value), "GUID_User IN (" & GUIDs & ")", Transaction:=Application.Database.OLEDBTransaction)
                 mSQL = "UPDATE tblUser SET Date_Changed=" & DateChanged & " WHERE GUID_User IN (" & GUIDs & ")"
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, mSQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
-            Case clsEnums.eEditDataFieldUser.RESTRICTION_OnlyProtect
+            Case clsEnums.eEditDataFieldUser.ShowOnlyProtected
                 _App.NetObjects.Access.UpdateTableBinaryItem(Application.Database.OLEDBConnection, "tblUser", "OnlyProtect", clsGlobalFunctions.TextStringToByteArray(Value), "GUID_User IN (" & GUIDs & ")", Transaction:=Application.Database.OLEDBTransaction)
                 mSQL = "UPDATE tblUser SET Date_Changed=" & DateChanged & " WHERE GUID_User IN (" & GUIDs & ")"
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, mSQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
-            Case clsEnums.eEditDataFieldUser.UseHerkunft
+            Case clsEnums.eEditDataFieldUser.UseHerkuenfte
                 _App.NetObjects.Access.UpdateTableBinaryItem(Application.Database.OLEDBConnection, "tblUser", "UseHerkuenfte", clsGlobalFunctions.TextStringToByteArray(Value), "GUID_User IN (" & GUIDs & ")", Transaction:=Application.Database.OLEDBTransaction)
                 mSQL = "UPDATE tblUser SET Date_Changed=" & DateChanged & " WHERE GUID_User IN (" & GUIDs & ")"
                 _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, mSQL, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
@@ -687,15 +687,15 @@ Public Class frmEditDataUser
 
             If mIsIntern = False Then
                 Select Case mEditDataField
-                    Case clsEnums.eEditDataFieldUser.Abteilung, clsEnums.eEditDataFieldUser.BenutzerSQL
+                    Case clsEnums.eEditDataFieldUser.Abteilung, clsEnums.eEditDataFieldUser.UserSQL
                         ' string (0..255)
                         mValue = txtWertText.Value
                         If CheckDeleteData(mValue, False) = False Then Exit Function
-                    Case clsEnums.eEditDataFieldUser.Flag_Service
+                    Case clsEnums.eEditDataFieldUser.Synchronisation
                         ' bool (null, false, true)
                         mValue = txtWert.Value
                         If CheckDeleteData(mValue, True) = False Then Exit Function
-                    Case clsEnums.eEditDataFieldUser.ListenBegrenzung
+                    Case clsEnums.eEditDataFieldUser.MaxCountListe
                         ' number (null)
                         mValue = txtWertText.Value
                         ' The "- keine Auswahl -" entry has the value 0, so it is rejected here. A
@@ -705,25 +705,25 @@ Public Class frmEditDataUser
                             Exit Function
                         End If
                     Case clsEnums.eEditDataFieldUser.BenutzerGruppe,
-                            clsEnums.eEditDataFieldUser.UseHerkunft
+                            clsEnums.eEditDataFieldUser.UseHerkuenfte
                         ' number -> string (null)
                         mValue = txtWert.Value
                         If CDbl(mValue) = 0 Then
                             MessageBox.Show("Bitte wählen Sie einen Wert aus der Liste.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                             Exit Function
                         End If
-                    Case clsEnums.eEditDataFieldUser.RESTRICTION_DisableBenutzerSQLFilter,
-                            clsEnums.eEditDataFieldUser.RESTRICTION_DisableHerausgabe,
-                            clsEnums.eEditDataFieldUser.RESTRICTION_SQLSelect,
-                            clsEnums.eEditDataFieldUser.RESTRICTION_SQLUpdate,
-                            clsEnums.eEditDataFieldUser.RESTRICTION_EditKorrekturItems,
-                            clsEnums.eEditDataFieldUser.RESTRICTION_Export,
-                            clsEnums.eEditDataFieldUser.RESTRICTION_ExportMBCS,
-                            clsEnums.eEditDataFieldUser.RESTRICTION_Import,
-                            clsEnums.eEditDataFieldUser.RESTRICTION_FFHMonitoring,
-                            clsEnums.eEditDataFieldUser.RESTRICTION_NoFalse,
-                            clsEnums.eEditDataFieldUser.RESTRICTION_NoIntern,
-                            clsEnums.eEditDataFieldUser.RESTRICTION_OnlyProtect
+                    Case clsEnums.eEditDataFieldUser.AllowDeactivateUserSQL,
+                            clsEnums.eEditDataFieldUser.AllowDeactivateHerausgabe,
+                            clsEnums.eEditDataFieldUser.AllowSQLSelect,
+                            clsEnums.eEditDataFieldUser.AllowSQLUpdate,
+                            clsEnums.eEditDataFieldUser.AllowEditKorrekturItems,
+                            clsEnums.eEditDataFieldUser.AllowExport,
+                            clsEnums.eEditDataFieldUser.AllowExportMBCS,
+                            clsEnums.eEditDataFieldUser.AllowImport,
+                            clsEnums.eEditDataFieldUser.AllowFFHMonitoring,
+                            clsEnums.eEditDataFieldUser.ShowNoFalse,
+                            clsEnums.eEditDataFieldUser.ShowNoIntern,
+                            clsEnums.eEditDataFieldUser.ShowOnlyProtected
                         ' number -> string (null, also 2)
                         mValue = txtWert.Value
                         If CDbl(mValue) = 0 Then
@@ -870,7 +870,7 @@ Public Class frmEditDataUser
 
         ' Non-admins are closed out before FillFields runs, so the fields are never filled for
         ' them.
-        If _App.User.UserGroup <> clsEnums.eUserGroup.Admin Then
+        If _App.User.UserGroup <> clsEnums.eUserGroup.Admin_3 Then
             MessageBox.Show("Sie besitzen keine Berechtigung für diese Aktion.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Me.Close()
         Else

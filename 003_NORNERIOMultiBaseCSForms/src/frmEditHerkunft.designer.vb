@@ -96,11 +96,11 @@ Partial Class frmEditHerkunft
             Me.txtBemerkung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
             Me.txtBemerkung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
             Me.txtBemerkung.BackGroundColor = System.Drawing.Color.Empty
-            Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Suchen_Dot
+            Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
             Me.txtBemerkung.ButtonTabStop = False
             Me.txtBemerkung.ButtonToolTip = ""
             Me.txtBemerkung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-            Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Text
+            Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
             Me.txtBemerkung.ContextMenuInt = Nothing
             Me.txtBemerkung.DisplayMember = ""
             Me.txtBemerkung.DisplayText = ""
@@ -139,7 +139,7 @@ Partial Class frmEditHerkunft
             Me.txtBemerkung.TextBackColor = System.Drawing.SystemColors.Window
             Me.txtBemerkung.TextColor = System.Drawing.Color.Black
             Me.txtBemerkung.TextReadOnlyColor = System.Drawing.Color.Black
-            Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+            Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
             Me.txtBemerkung.Value = ""
             Me.txtBemerkung.ValueMember = ""
             '
@@ -151,11 +151,11 @@ Partial Class frmEditHerkunft
             Me.txtHerkunft.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
             Me.txtHerkunft.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
             Me.txtHerkunft.BackGroundColor = System.Drawing.Color.Empty
-            Me.txtHerkunft.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Suchen_Dot
+            Me.txtHerkunft.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
             Me.txtHerkunft.ButtonTabStop = False
             Me.txtHerkunft.ButtonToolTip = ""
             Me.txtHerkunft.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-            Me.txtHerkunft.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Text
+            Me.txtHerkunft.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
             Me.txtHerkunft.ContextMenuInt = Nothing
             Me.txtHerkunft.DisplayMember = ""
             Me.txtHerkunft.DisplayText = ""
@@ -194,7 +194,7 @@ Partial Class frmEditHerkunft
             Me.txtHerkunft.TextBackColor = System.Drawing.SystemColors.Window
             Me.txtHerkunft.TextColor = System.Drawing.Color.Black
             Me.txtHerkunft.TextReadOnlyColor = System.Drawing.Color.Black
-            Me.txtHerkunft.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+            Me.txtHerkunft.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
             Me.txtHerkunft.Value = ""
             Me.txtHerkunft.ValueMember = ""
             '
@@ -215,11 +215,11 @@ Partial Class frmEditHerkunft
             Me.txtGUIDHerkunft.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
             Me.txtGUIDHerkunft.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
             Me.txtGUIDHerkunft.BackGroundColor = System.Drawing.Color.Empty
-            Me.txtGUIDHerkunft.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Suchen_Dot
+            Me.txtGUIDHerkunft.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
             Me.txtGUIDHerkunft.ButtonTabStop = False
             Me.txtGUIDHerkunft.ButtonToolTip = ""
             Me.txtGUIDHerkunft.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-            Me.txtGUIDHerkunft.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Text
+            Me.txtGUIDHerkunft.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
             Me.txtGUIDHerkunft.ContextMenuInt = Nothing
             Me.txtGUIDHerkunft.DisplayMember = ""
             Me.txtGUIDHerkunft.DisplayText = ""
@@ -258,7 +258,7 @@ Partial Class frmEditHerkunft
             Me.txtGUIDHerkunft.TextBackColor = System.Drawing.SystemColors.Window
             Me.txtGUIDHerkunft.TextColor = System.Drawing.Color.Black
             Me.txtGUIDHerkunft.TextReadOnlyColor = System.Drawing.Color.Black
-            Me.txtGUIDHerkunft.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+            Me.txtGUIDHerkunft.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
             Me.txtGUIDHerkunft.Value = ""
             Me.txtGUIDHerkunft.ValueMember = ""
             '
@@ -333,7 +333,7 @@ Partial Class frmEditHerkunft
             Me.txtSynchronisation.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
             Me.txtSynchronisation.DataFilter = ""
             Me.txtSynchronisation.DataTable = Nothing
-            Me.txtSynchronisation.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.ComboboxDataset
+            Me.txtSynchronisation.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
             Me.txtSynchronisation.DisplayMember = ""
             Me.txtSynchronisation.ExcludeSearchColumns = CType(resources.GetObject("txtSynchronisation.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
             Me.txtSynchronisation.IsButtonEnabled = True
@@ -372,7 +372,7 @@ Partial Class frmEditHerkunft
             Me.txtSynchronisation.TextActiveBackColor = System.Drawing.Color.White
             Me.txtSynchronisation.TextBackColor = System.Drawing.Color.White
             Me.txtSynchronisation.Ticks = CType(0, Long)
-            Me.txtSynchronisation.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.List
+            Me.txtSynchronisation.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
             Me.txtSynchronisation.Value = ""
             Me.txtSynchronisation.ValueMember = ""
             Me.txtSynchronisation.VisibleColumns = CType(resources.GetObject("txtSynchronisation.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -386,11 +386,11 @@ Partial Class frmEditHerkunft
             Me.txtKuerzel.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
             Me.txtKuerzel.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
             Me.txtKuerzel.BackGroundColor = System.Drawing.Color.Empty
-            Me.txtKuerzel.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Suchen_Dot
+            Me.txtKuerzel.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
             Me.txtKuerzel.ButtonTabStop = False
             Me.txtKuerzel.ButtonToolTip = ""
             Me.txtKuerzel.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-            Me.txtKuerzel.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Text
+            Me.txtKuerzel.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
             Me.txtKuerzel.ContextMenuInt = Nothing
             Me.txtKuerzel.DisplayMember = ""
             Me.txtKuerzel.DisplayText = ""
@@ -429,7 +429,7 @@ Partial Class frmEditHerkunft
             Me.txtKuerzel.TextBackColor = System.Drawing.SystemColors.Window
             Me.txtKuerzel.TextColor = System.Drawing.Color.Black
             Me.txtKuerzel.TextReadOnlyColor = System.Drawing.Color.Black
-            Me.txtKuerzel.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+            Me.txtKuerzel.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
             Me.txtKuerzel.Value = ""
             Me.txtKuerzel.ValueMember = ""
             '
@@ -458,11 +458,11 @@ Partial Class frmEditHerkunft
             Me.txtAnzahl.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
             Me.txtAnzahl.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
             Me.txtAnzahl.BackGroundColor = System.Drawing.Color.Empty
-            Me.txtAnzahl.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Suchen_Dot
+            Me.txtAnzahl.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
             Me.txtAnzahl.ButtonTabStop = False
             Me.txtAnzahl.ButtonToolTip = ""
             Me.txtAnzahl.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-            Me.txtAnzahl.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Text
+            Me.txtAnzahl.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
             Me.txtAnzahl.ContextMenuInt = Nothing
             Me.txtAnzahl.DisplayMember = ""
             Me.txtAnzahl.DisplayText = ""
@@ -501,7 +501,7 @@ Partial Class frmEditHerkunft
             Me.txtAnzahl.TextBackColor = System.Drawing.SystemColors.Window
             Me.txtAnzahl.TextColor = System.Drawing.Color.Black
             Me.txtAnzahl.TextReadOnlyColor = System.Drawing.Color.Black
-            Me.txtAnzahl.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+            Me.txtAnzahl.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
             Me.txtAnzahl.Value = ""
             Me.txtAnzahl.ValueMember = ""
             '
@@ -513,11 +513,11 @@ Partial Class frmEditHerkunft
             Me.txtErfassungszeitraum.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
             Me.txtErfassungszeitraum.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
             Me.txtErfassungszeitraum.BackGroundColor = System.Drawing.Color.Empty
-            Me.txtErfassungszeitraum.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Suchen_Dot
+            Me.txtErfassungszeitraum.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
             Me.txtErfassungszeitraum.ButtonTabStop = False
             Me.txtErfassungszeitraum.ButtonToolTip = ""
             Me.txtErfassungszeitraum.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-            Me.txtErfassungszeitraum.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Text
+            Me.txtErfassungszeitraum.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
             Me.txtErfassungszeitraum.ContextMenuInt = Nothing
             Me.txtErfassungszeitraum.DisplayMember = ""
             Me.txtErfassungszeitraum.DisplayText = ""
@@ -556,7 +556,7 @@ Partial Class frmEditHerkunft
             Me.txtErfassungszeitraum.TextBackColor = System.Drawing.SystemColors.Window
             Me.txtErfassungszeitraum.TextColor = System.Drawing.Color.Black
             Me.txtErfassungszeitraum.TextReadOnlyColor = System.Drawing.Color.Black
-            Me.txtErfassungszeitraum.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+            Me.txtErfassungszeitraum.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
             Me.txtErfassungszeitraum.Value = ""
             Me.txtErfassungszeitraum.ValueMember = ""
             '
@@ -568,11 +568,11 @@ Partial Class frmEditHerkunft
             Me.cboArtenspektrum.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
             Me.cboArtenspektrum.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
             Me.cboArtenspektrum.BackGroundColor = System.Drawing.Color.Empty
-            Me.cboArtenspektrum.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Suchen_Dot
+            Me.cboArtenspektrum.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
             Me.cboArtenspektrum.ButtonTabStop = False
             Me.cboArtenspektrum.ButtonToolTip = ""
             Me.cboArtenspektrum.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-            Me.cboArtenspektrum.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Text
+            Me.cboArtenspektrum.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
             Me.cboArtenspektrum.ContextMenuInt = Nothing
             Me.cboArtenspektrum.DisplayMember = ""
             Me.cboArtenspektrum.DisplayText = ""
@@ -611,7 +611,7 @@ Partial Class frmEditHerkunft
             Me.cboArtenspektrum.TextBackColor = System.Drawing.Color.White
             Me.cboArtenspektrum.TextColor = System.Drawing.Color.Black
             Me.cboArtenspektrum.TextReadOnlyColor = System.Drawing.Color.Black
-            Me.cboArtenspektrum.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboList
+            Me.cboArtenspektrum.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
             Me.cboArtenspektrum.Value = ""
             Me.cboArtenspektrum.ValueMember = ""
             '
@@ -623,11 +623,11 @@ Partial Class frmEditHerkunft
             Me.txtArten.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
             Me.txtArten.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
             Me.txtArten.BackGroundColor = System.Drawing.Color.Empty
-            Me.txtArten.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Suchen_Dot
+            Me.txtArten.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
             Me.txtArten.ButtonTabStop = False
             Me.txtArten.ButtonToolTip = ""
             Me.txtArten.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-            Me.txtArten.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Text
+            Me.txtArten.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
             Me.txtArten.ContextMenuInt = Nothing
             Me.txtArten.DisplayMember = ""
             Me.txtArten.DisplayText = ""
@@ -666,7 +666,7 @@ Partial Class frmEditHerkunft
             Me.txtArten.TextBackColor = System.Drawing.SystemColors.Window
             Me.txtArten.TextColor = System.Drawing.Color.Black
             Me.txtArten.TextReadOnlyColor = System.Drawing.Color.Black
-            Me.txtArten.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+            Me.txtArten.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
             Me.txtArten.Value = ""
             Me.txtArten.ValueMember = ""
             '
@@ -678,11 +678,11 @@ Partial Class frmEditHerkunft
             Me.cboErfassungsmethodik.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
             Me.cboErfassungsmethodik.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
             Me.cboErfassungsmethodik.BackGroundColor = System.Drawing.Color.Empty
-            Me.cboErfassungsmethodik.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Suchen_Dot
+            Me.cboErfassungsmethodik.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
             Me.cboErfassungsmethodik.ButtonTabStop = False
             Me.cboErfassungsmethodik.ButtonToolTip = ""
             Me.cboErfassungsmethodik.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-            Me.cboErfassungsmethodik.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Text
+            Me.cboErfassungsmethodik.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
             Me.cboErfassungsmethodik.ContextMenuInt = Nothing
             Me.cboErfassungsmethodik.DisplayMember = ""
             Me.cboErfassungsmethodik.DisplayText = ""
@@ -721,7 +721,7 @@ Partial Class frmEditHerkunft
             Me.cboErfassungsmethodik.TextBackColor = System.Drawing.Color.White
             Me.cboErfassungsmethodik.TextColor = System.Drawing.Color.Black
             Me.cboErfassungsmethodik.TextReadOnlyColor = System.Drawing.Color.Black
-            Me.cboErfassungsmethodik.Type = NORNERIO.Standard.Controls.Eingabe.eType.Combobox
+            Me.cboErfassungsmethodik.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
             Me.cboErfassungsmethodik.Value = ""
             Me.cboErfassungsmethodik.ValueMember = ""
             '
@@ -733,11 +733,11 @@ Partial Class frmEditHerkunft
             Me.txtUntersuchungsgebiet.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
             Me.txtUntersuchungsgebiet.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
             Me.txtUntersuchungsgebiet.BackGroundColor = System.Drawing.Color.Empty
-            Me.txtUntersuchungsgebiet.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Suchen_Dot
+            Me.txtUntersuchungsgebiet.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
             Me.txtUntersuchungsgebiet.ButtonTabStop = False
             Me.txtUntersuchungsgebiet.ButtonToolTip = "Untersuchungsgebiet auswählen"
             Me.txtUntersuchungsgebiet.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-            Me.txtUntersuchungsgebiet.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Text
+            Me.txtUntersuchungsgebiet.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
             Me.txtUntersuchungsgebiet.ContextMenuInt = Nothing
             Me.txtUntersuchungsgebiet.DisplayMember = ""
             Me.txtUntersuchungsgebiet.DisplayText = ""
@@ -776,7 +776,7 @@ Partial Class frmEditHerkunft
             Me.txtUntersuchungsgebiet.TextBackColor = System.Drawing.SystemColors.Window
             Me.txtUntersuchungsgebiet.TextColor = System.Drawing.Color.Black
             Me.txtUntersuchungsgebiet.TextReadOnlyColor = System.Drawing.Color.Black
-            Me.txtUntersuchungsgebiet.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+            Me.txtUntersuchungsgebiet.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
             Me.txtUntersuchungsgebiet.Value = ""
             Me.txtUntersuchungsgebiet.ValueMember = ""
             '
@@ -788,11 +788,11 @@ Partial Class frmEditHerkunft
             Me.cboErfassungstyp.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
             Me.cboErfassungstyp.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
             Me.cboErfassungstyp.BackGroundColor = System.Drawing.Color.Empty
-            Me.cboErfassungstyp.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Suchen_Dot
+            Me.cboErfassungstyp.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
             Me.cboErfassungstyp.ButtonTabStop = False
             Me.cboErfassungstyp.ButtonToolTip = ""
             Me.cboErfassungstyp.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-            Me.cboErfassungstyp.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Text
+            Me.cboErfassungstyp.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
             Me.cboErfassungstyp.ContextMenuInt = Nothing
             Me.cboErfassungstyp.DisplayMember = ""
             Me.cboErfassungstyp.DisplayText = ""
@@ -831,7 +831,7 @@ Partial Class frmEditHerkunft
             Me.cboErfassungstyp.TextBackColor = System.Drawing.Color.White
             Me.cboErfassungstyp.TextColor = System.Drawing.Color.Black
             Me.cboErfassungstyp.TextReadOnlyColor = System.Drawing.Color.Black
-            Me.cboErfassungstyp.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboList
+            Me.cboErfassungstyp.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
             Me.cboErfassungstyp.Value = ""
             Me.cboErfassungstyp.ValueMember = ""
             '
@@ -843,11 +843,11 @@ Partial Class frmEditHerkunft
             Me.txtKontakt.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
             Me.txtKontakt.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
             Me.txtKontakt.BackGroundColor = System.Drawing.Color.Empty
-            Me.txtKontakt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Suchen_Dot
+            Me.txtKontakt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
             Me.txtKontakt.ButtonTabStop = False
             Me.txtKontakt.ButtonToolTip = ""
             Me.txtKontakt.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-            Me.txtKontakt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Text
+            Me.txtKontakt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
             Me.txtKontakt.ContextMenuInt = Nothing
             Me.txtKontakt.DisplayMember = ""
             Me.txtKontakt.DisplayText = ""
@@ -886,7 +886,7 @@ Partial Class frmEditHerkunft
             Me.txtKontakt.TextBackColor = System.Drawing.SystemColors.Window
             Me.txtKontakt.TextColor = System.Drawing.Color.Black
             Me.txtKontakt.TextReadOnlyColor = System.Drawing.Color.Black
-            Me.txtKontakt.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+            Me.txtKontakt.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
             Me.txtKontakt.Value = ""
             Me.txtKontakt.ValueMember = ""
             '

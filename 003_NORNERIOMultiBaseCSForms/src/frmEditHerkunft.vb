@@ -31,10 +31,10 @@ Public Class frmEditHerkunft
       ) As UserControls.frmSearchOrte
             Get
                   If _frmSearchOrte Is Nothing Then
-                        If Not Application.Objects.Exists(clsApplication_Objects.eObjects.SearchOrte) Then
-                              Application.Objects.AddObject(clsApplication_Objects.eObjects.SearchOrte, New UserControls.frmSearchOrte(Application, "", ""))
+                        If Not Application.Objects.Exists(clsApplication_Objects.eObjects.SearchOrt) Then
+                              Application.Objects.AddObject(clsApplication_Objects.eObjects.SearchOrt, New UserControls.frmSearchOrte(Application, "", ""))
                         End If
-                        _frmSearchOrte = CType(Application.Objects.GetObject(clsApplication_Objects.eObjects.SearchOrte), UserControls.frmSearchOrte)
+                        _frmSearchOrte = CType(Application.Objects.GetObject(clsApplication_Objects.eObjects.SearchOrt), UserControls.frmSearchOrte)
                   End If
                   With _frmSearchOrte
                         .Include_Gliederung = False
@@ -124,7 +124,7 @@ Public Class frmEditHerkunft
             ' In Access, empty strings are filtered out as well as NULLs. Other DBMS only filter
             ' out NULLs.
             Select Case _App.Database.DBMS
-                  Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access
+                  Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess
                         strSQL = "SELECT DISTINCT Erfassungsmethodik FROM tblHerkunft WHERE NOT Erfassungsmethodik IS NULL AND NOT Erfassungsmethodik LIKE ''"
                   Case Else
                         strSQL = "SELECT DISTINCT Erfassungsmethodik FROM tblHerkunft WHERE NOT Erfassungsmethodik IS NULL"
@@ -140,7 +140,7 @@ Public Class frmEditHerkunft
 
 
             With txtSynchronisation
-                  .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.List
+                  .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
                   .OwnerForm = ParentForm
                   .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Herkunft), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Herkunft), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Herkunft), lstStrings)
                   .IsShowAllIfOnlyOneLeft = True
@@ -273,16 +273,16 @@ Public Class frmEditHerkunft
                   ' A locked record always shows the lock button. An unlocked one shows it only to
                   ' users who may set and remove locks.
                   If _Herkunft.IsLocked Then
-                        cmdLockStatus.Checked = ButtonCheckState.Checked
+                        cmdLockStatus.Checked = ComponentFactory.Krypton.Toolkit.ButtonCheckState.Checked
                         cmdLockStatus.Visible = True
-                        If _App.UserRights.AllowLockItems And _App.User.HasRights(clsEnums.eUserRights.OtherContent_RemoveLocks, "", "", "") Then
+                        If _App.UserRights.AllowLockItems And _App.User.HasRights(clsEnums.eUserRights.eEditLockStatus, "", "", "") Then
                               cmdLockStatus.ToolTipTitle = "Änderungsschutz aktiv, hier klicken um den Änderungsschutz auszuschalten"
                         Else
                               cmdLockStatus.ToolTipTitle = "Änderungsschutz aktiv"
                         End If
                   Else
-                        cmdLockStatus.Checked = ButtonCheckState.Unchecked
-                        If _App.UserRights.AllowLockItems And _App.User.HasRights(clsEnums.eUserRights.OtherContent_RemoveLocks, "", "", "") Then
+                        cmdLockStatus.Checked = ComponentFactory.Krypton.Toolkit.ButtonCheckState.Unchecked
+                        If _App.UserRights.AllowLockItems And _App.User.HasRights(clsEnums.eUserRights.eEditLockStatus, "", "", "") Then
                               cmdLockStatus.ToolTipTitle = "Änderungsschutz nicht aktiv, hier klicken um den Änderungsschutz einzuschalten"
                               cmdLockStatus.Visible = True
                         End If
@@ -291,24 +291,24 @@ Public Class frmEditHerkunft
                   ' ID_Owner > 0 marks an official element. Only a user with the same ID_Owner and
                   ' global insert rights is offered the switch to turn it off.
                   If _Herkunft.ID_Owner > 0 Then
-                        cmdOffiziell.Checked = ButtonCheckState.Checked
+                        cmdOffiziell.Checked = ComponentFactory.Krypton.Toolkit.ButtonCheckState.Checked
                         cmdOffiziell.Visible = True
-                        If _App.User.HasRights(clsEnums.eUserRights.CharacteristicValues_GlobalInsert, "", "", "") Then
+                        If _App.User.HasRights(clsEnums.eUserRights.eEditOffiziellStatus, "", "", "") Then
                               If _App.UserRights.ID_Owner = _Herkunft.ID_Owner Then
-                                    cmdOffiziell.ToolTipTitle = "Offizielles Element (" & _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Mandant, CStr(_Herkunft.ID_Owner), clsEnums.eSprache.Deutsch) & "), hier klicken um den Status auszuschalten"
+                                    cmdOffiziell.ToolTipTitle = "Offizielles Element (" & _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Owner, CStr(_Herkunft.ID_Owner), clsEnums.eSprache.German) & "), hier klicken um den Status auszuschalten"
                               Else
-                                    cmdOffiziell.ToolTipTitle = "Offizielles Element (" & _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Mandant, CStr(_Herkunft.ID_Owner), clsEnums.eSprache.Deutsch) & ")"
+                                    cmdOffiziell.ToolTipTitle = "Offizielles Element (" & _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Owner, CStr(_Herkunft.ID_Owner), clsEnums.eSprache.German) & ")"
                               End If
                         Else
-                              cmdOffiziell.ToolTipTitle = "Offizielles Element (" & _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Mandant, CStr(_Herkunft.ID_Owner), clsEnums.eSprache.Deutsch) & ")"
+                              cmdOffiziell.ToolTipTitle = "Offizielles Element (" & _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Owner, CStr(_Herkunft.ID_Owner), clsEnums.eSprache.German) & ")"
                         End If
 
 
                   Else
-                        cmdOffiziell.Checked = ButtonCheckState.Unchecked
+                        cmdOffiziell.Checked = ComponentFactory.Krypton.Toolkit.ButtonCheckState.Unchecked
                         ' VB "And" evaluates both operands, so HasRights is called even when
                         ' ID_Owner is 0.
-                        If _App.UserRights.ID_Owner > 0 And _App.User.HasRights(clsEnums.eUserRights.CharacteristicValues_GlobalInsert, "", "", "") Then
+                        If _App.UserRights.ID_Owner > 0 And _App.User.HasRights(clsEnums.eUserRights.eEditOffiziellStatus, "", "", "") Then
                               cmdOffiziell.ToolTipTitle = "Kein Offizielles Element, hier klicken um den Status einzuschalten"
                               cmdOffiziell.Visible = True
                         End If
@@ -502,7 +502,7 @@ Public Class frmEditHerkunft
                   Exit Sub
             End If
 
-            If Not _App.User.HasRights(clsEnums.eUserRights.OtherContent_RemoveLocks, "", "", "") Then
+            If Not _App.User.HasRights(clsEnums.eUserRights.eEditLockStatus, "", "", "") Then
                   RefreshButtons()
                   Exit Sub
             End If
@@ -600,7 +600,7 @@ Public Class frmEditHerkunft
                   Exit Sub
             End If
 
-            If _App.UserRights.ID_Owner > 0 And _App.User.HasRights(clsEnums.eUserRights.CharacteristicValues_GlobalInsert, "", "", "") Then
+            If _App.UserRights.ID_Owner > 0 And _App.User.HasRights(clsEnums.eUserRights.eEditOffiziellStatus, "", "", "") Then
                   ' Toggles only between unowned and the user's own owner. A record owned by
                   ' another owner stays unchanged.
                   If _Herkunft.ID_Owner = 0 Then

@@ -94,12 +94,12 @@ Partial Class frmEditLiteratur
         Me.txtVermerk.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtVermerk.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtVermerk.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtVermerk.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Kein
+        Me.txtVermerk.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtVermerk.ButtonImageUser = Nothing
         Me.txtVermerk.ButtonTabStop = False
         Me.txtVermerk.ButtonToolTip = ""
         Me.txtVermerk.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtVermerk.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Keine
+        Me.txtVermerk.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtVermerk.ContextMenuInt = Nothing
         Me.txtVermerk.DisplayMember = ""
         Me.txtVermerk.DisplayText = ""
@@ -142,7 +142,7 @@ Partial Class frmEditLiteratur
         Me.txtVermerk.TextColor = System.Drawing.Color.Black
         Me.txtVermerk.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtVermerk.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtVermerk.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtVermerk.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtVermerk.Value = ""
         Me.txtVermerk.ValueMember = ""
         '
@@ -154,12 +154,12 @@ Partial Class frmEditLiteratur
         Me.txtBandNr.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBandNr.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBandNr.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBandNr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Kein
+        Me.txtBandNr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtBandNr.ButtonImageUser = Nothing
         Me.txtBandNr.ButtonTabStop = False
         Me.txtBandNr.ButtonToolTip = ""
         Me.txtBandNr.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBandNr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Keine
+        Me.txtBandNr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtBandNr.ContextMenuInt = Nothing
         Me.txtBandNr.DisplayMember = ""
         Me.txtBandNr.DisplayText = ""
@@ -202,7 +202,7 @@ Partial Class frmEditLiteratur
         Me.txtBandNr.TextColor = System.Drawing.Color.Black
         Me.txtBandNr.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBandNr.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtBandNr.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtBandNr.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBandNr.Value = ""
         Me.txtBandNr.ValueMember = ""
         '
@@ -214,12 +214,12 @@ Partial Class frmEditLiteratur
         Me.txtJournal.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtJournal.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtJournal.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtJournal.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Kein
+        Me.txtJournal.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtJournal.ButtonImageUser = Nothing
         Me.txtJournal.ButtonTabStop = False
         Me.txtJournal.ButtonToolTip = ""
         Me.txtJournal.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtJournal.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Keine
+        Me.txtJournal.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtJournal.ContextMenuInt = Nothing
         Me.txtJournal.DisplayMember = ""
         Me.txtJournal.DisplayText = ""
@@ -262,7 +262,7 @@ Partial Class frmEditLiteratur
         Me.txtJournal.TextColor = System.Drawing.Color.Black
         Me.txtJournal.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtJournal.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtJournal.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtJournal.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtJournal.Value = ""
         Me.txtJournal.ValueMember = ""
         '
@@ -282,12 +282,12 @@ Partial Class frmEditLiteratur
         Me.cboVorhanden.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboVorhanden.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboVorhanden.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboVorhanden.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Kein
+        Me.cboVorhanden.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboVorhanden.ButtonImageUser = Nothing
         Me.cboVorhanden.ButtonTabStop = False
         Me.cboVorhanden.ButtonToolTip = ""
         Me.cboVorhanden.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboVorhanden.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Keine
+        Me.cboVorhanden.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboVorhanden.ContextMenuInt = Nothing
         Me.cboVorhanden.DisplayMember = ""
         Me.cboVorhanden.DisplayText = ""
@@ -330,7 +330,7 @@ Partial Class frmEditLiteratur
         Me.cboVorhanden.TextColor = System.Drawing.Color.Black
         Me.cboVorhanden.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboVorhanden.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboVorhanden.Type = NORNERIO.Standard.Controls.Eingabe.eType.Combo
+        Me.cboVorhanden.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboVorhanden.Value = ""
         Me.cboVorhanden.ValueMember = ""
         '
@@ -342,12 +342,12 @@ Partial Class frmEditLiteratur
         Me.txtSchlagwort.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtSchlagwort.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtSchlagwort.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtSchlagwort.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Kein
+        Me.txtSchlagwort.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtSchlagwort.ButtonImageUser = Nothing
         Me.txtSchlagwort.ButtonTabStop = False
         Me.txtSchlagwort.ButtonToolTip = ""
         Me.txtSchlagwort.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtSchlagwort.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Keine
+        Me.txtSchlagwort.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtSchlagwort.ContextMenuInt = Nothing
         Me.txtSchlagwort.DisplayMember = ""
         Me.txtSchlagwort.DisplayText = ""
@@ -390,7 +390,7 @@ Partial Class frmEditLiteratur
         Me.txtSchlagwort.TextColor = System.Drawing.Color.Black
         Me.txtSchlagwort.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtSchlagwort.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtSchlagwort.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtSchlagwort.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtSchlagwort.Value = ""
         Me.txtSchlagwort.ValueMember = ""
         '
@@ -402,12 +402,12 @@ Partial Class frmEditLiteratur
         Me.txtSignatur.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtSignatur.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtSignatur.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtSignatur.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Kein
+        Me.txtSignatur.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtSignatur.ButtonImageUser = Nothing
         Me.txtSignatur.ButtonTabStop = False
         Me.txtSignatur.ButtonToolTip = ""
         Me.txtSignatur.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtSignatur.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Keine
+        Me.txtSignatur.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtSignatur.ContextMenuInt = Nothing
         Me.txtSignatur.DisplayMember = ""
         Me.txtSignatur.DisplayText = ""
@@ -450,7 +450,7 @@ Partial Class frmEditLiteratur
         Me.txtSignatur.TextColor = System.Drawing.Color.Black
         Me.txtSignatur.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtSignatur.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtSignatur.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtSignatur.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtSignatur.Value = ""
         Me.txtSignatur.ValueMember = ""
         '
@@ -462,12 +462,12 @@ Partial Class frmEditLiteratur
         Me.txtDateiname.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtDateiname.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtDateiname.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtDateiname.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Kein
+        Me.txtDateiname.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtDateiname.ButtonImageUser = Nothing
         Me.txtDateiname.ButtonTabStop = False
         Me.txtDateiname.ButtonToolTip = ""
         Me.txtDateiname.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtDateiname.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Keine
+        Me.txtDateiname.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtDateiname.ContextMenuInt = Nothing
         Me.txtDateiname.DisplayMember = ""
         Me.txtDateiname.DisplayText = ""
@@ -510,7 +510,7 @@ Partial Class frmEditLiteratur
         Me.txtDateiname.TextColor = System.Drawing.Color.Black
         Me.txtDateiname.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtDateiname.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtDateiname.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtDateiname.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtDateiname.Value = ""
         Me.txtDateiname.ValueMember = ""
         '
@@ -522,12 +522,12 @@ Partial Class frmEditLiteratur
         Me.cboZeitschrift.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboZeitschrift.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboZeitschrift.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboZeitschrift.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Kein
+        Me.cboZeitschrift.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboZeitschrift.ButtonImageUser = Nothing
         Me.cboZeitschrift.ButtonTabStop = False
         Me.cboZeitschrift.ButtonToolTip = ""
         Me.cboZeitschrift.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboZeitschrift.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Keine
+        Me.cboZeitschrift.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboZeitschrift.ContextMenuInt = Nothing
         Me.cboZeitschrift.DisplayMember = ""
         Me.cboZeitschrift.DisplayText = ""
@@ -570,7 +570,7 @@ Partial Class frmEditLiteratur
         Me.cboZeitschrift.TextColor = System.Drawing.Color.Black
         Me.cboZeitschrift.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboZeitschrift.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboZeitschrift.Type = NORNERIO.Standard.Controls.Eingabe.eType.Combo
+        Me.cboZeitschrift.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboZeitschrift.Value = ""
         Me.cboZeitschrift.ValueMember = ""
         '
@@ -582,12 +582,12 @@ Partial Class frmEditLiteratur
         Me.cboDokumententyp.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboDokumententyp.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboDokumententyp.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboDokumententyp.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Kein
+        Me.cboDokumententyp.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboDokumententyp.ButtonImageUser = Nothing
         Me.cboDokumententyp.ButtonTabStop = False
         Me.cboDokumententyp.ButtonToolTip = ""
         Me.cboDokumententyp.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboDokumententyp.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Keine
+        Me.cboDokumententyp.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboDokumententyp.ContextMenuInt = Nothing
         Me.cboDokumententyp.DisplayMember = ""
         Me.cboDokumententyp.DisplayText = ""
@@ -630,7 +630,7 @@ Partial Class frmEditLiteratur
         Me.cboDokumententyp.TextColor = System.Drawing.Color.Black
         Me.cboDokumententyp.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboDokumententyp.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboDokumententyp.Type = NORNERIO.Standard.Controls.Eingabe.eType.Combo
+        Me.cboDokumententyp.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboDokumententyp.Value = ""
         Me.cboDokumententyp.ValueMember = ""
         '
@@ -642,12 +642,12 @@ Partial Class frmEditLiteratur
         Me.cboAutor.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboAutor.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboAutor.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboAutor.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Kein
+        Me.cboAutor.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboAutor.ButtonImageUser = Nothing
         Me.cboAutor.ButtonTabStop = False
         Me.cboAutor.ButtonToolTip = ""
         Me.cboAutor.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboAutor.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Keine
+        Me.cboAutor.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboAutor.ContextMenuInt = Nothing
         Me.cboAutor.DisplayMember = ""
         Me.cboAutor.DisplayText = ""
@@ -690,7 +690,7 @@ Partial Class frmEditLiteratur
         Me.cboAutor.TextColor = System.Drawing.Color.Black
         Me.cboAutor.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboAutor.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboAutor.Type = NORNERIO.Standard.Controls.Eingabe.eType.Combo
+        Me.cboAutor.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboAutor.Value = ""
         Me.cboAutor.ValueMember = ""
         '
@@ -702,12 +702,12 @@ Partial Class frmEditLiteratur
         Me.txtVerlag.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtVerlag.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtVerlag.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtVerlag.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Kein
+        Me.txtVerlag.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtVerlag.ButtonImageUser = Nothing
         Me.txtVerlag.ButtonTabStop = False
         Me.txtVerlag.ButtonToolTip = ""
         Me.txtVerlag.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtVerlag.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Keine
+        Me.txtVerlag.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtVerlag.ContextMenuInt = Nothing
         Me.txtVerlag.DisplayMember = ""
         Me.txtVerlag.DisplayText = ""
@@ -750,7 +750,7 @@ Partial Class frmEditLiteratur
         Me.txtVerlag.TextColor = System.Drawing.Color.Black
         Me.txtVerlag.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtVerlag.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtVerlag.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtVerlag.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtVerlag.Value = ""
         Me.txtVerlag.ValueMember = ""
         '
@@ -762,12 +762,12 @@ Partial Class frmEditLiteratur
         Me.txtSeiten.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtSeiten.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtSeiten.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtSeiten.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Kein
+        Me.txtSeiten.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtSeiten.ButtonImageUser = Nothing
         Me.txtSeiten.ButtonTabStop = False
         Me.txtSeiten.ButtonToolTip = ""
         Me.txtSeiten.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtSeiten.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Keine
+        Me.txtSeiten.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtSeiten.ContextMenuInt = Nothing
         Me.txtSeiten.DisplayMember = ""
         Me.txtSeiten.DisplayText = ""
@@ -810,7 +810,7 @@ Partial Class frmEditLiteratur
         Me.txtSeiten.TextColor = System.Drawing.Color.Black
         Me.txtSeiten.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtSeiten.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtSeiten.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtSeiten.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtSeiten.Value = ""
         Me.txtSeiten.ValueMember = ""
         '
@@ -822,12 +822,12 @@ Partial Class frmEditLiteratur
         Me.txtHeft.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtHeft.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtHeft.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtHeft.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Kein
+        Me.txtHeft.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtHeft.ButtonImageUser = Nothing
         Me.txtHeft.ButtonTabStop = False
         Me.txtHeft.ButtonToolTip = ""
         Me.txtHeft.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtHeft.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Keine
+        Me.txtHeft.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtHeft.ContextMenuInt = Nothing
         Me.txtHeft.DisplayMember = ""
         Me.txtHeft.DisplayText = ""
@@ -870,7 +870,7 @@ Partial Class frmEditLiteratur
         Me.txtHeft.TextColor = System.Drawing.Color.Black
         Me.txtHeft.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtHeft.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtHeft.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtHeft.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtHeft.Value = ""
         Me.txtHeft.ValueMember = ""
         '
@@ -882,12 +882,12 @@ Partial Class frmEditLiteratur
         Me.txtJahrgang.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtJahrgang.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtJahrgang.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtJahrgang.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Kein
+        Me.txtJahrgang.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtJahrgang.ButtonImageUser = Nothing
         Me.txtJahrgang.ButtonTabStop = False
         Me.txtJahrgang.ButtonToolTip = ""
         Me.txtJahrgang.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtJahrgang.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Keine
+        Me.txtJahrgang.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtJahrgang.ContextMenuInt = Nothing
         Me.txtJahrgang.DisplayMember = ""
         Me.txtJahrgang.DisplayText = ""
@@ -930,7 +930,7 @@ Partial Class frmEditLiteratur
         Me.txtJahrgang.TextColor = System.Drawing.Color.Black
         Me.txtJahrgang.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtJahrgang.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtJahrgang.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtJahrgang.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtJahrgang.Value = ""
         Me.txtJahrgang.ValueMember = ""
         '
@@ -942,12 +942,12 @@ Partial Class frmEditLiteratur
         Me.txtJahr.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtJahr.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtJahr.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Kein
+        Me.txtJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtJahr.ButtonImageUser = Nothing
         Me.txtJahr.ButtonTabStop = False
         Me.txtJahr.ButtonToolTip = ""
         Me.txtJahr.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Keine
+        Me.txtJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtJahr.ContextMenuInt = Nothing
         Me.txtJahr.DisplayMember = ""
         Me.txtJahr.DisplayText = ""
@@ -990,7 +990,7 @@ Partial Class frmEditLiteratur
         Me.txtJahr.TextColor = System.Drawing.Color.Black
         Me.txtJahr.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtJahr.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtJahr.Value = ""
         Me.txtJahr.ValueMember = ""
         '
@@ -1002,12 +1002,12 @@ Partial Class frmEditLiteratur
         Me.txtUntertitel.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtUntertitel.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtUntertitel.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtUntertitel.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Kein
+        Me.txtUntertitel.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtUntertitel.ButtonImageUser = Nothing
         Me.txtUntertitel.ButtonTabStop = False
         Me.txtUntertitel.ButtonToolTip = ""
         Me.txtUntertitel.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtUntertitel.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Keine
+        Me.txtUntertitel.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtUntertitel.ContextMenuInt = Nothing
         Me.txtUntertitel.DisplayMember = ""
         Me.txtUntertitel.DisplayText = ""
@@ -1050,7 +1050,7 @@ Partial Class frmEditLiteratur
         Me.txtUntertitel.TextColor = System.Drawing.Color.Black
         Me.txtUntertitel.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtUntertitel.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtUntertitel.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtUntertitel.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtUntertitel.Value = ""
         Me.txtUntertitel.ValueMember = ""
         '
@@ -1071,12 +1071,12 @@ Partial Class frmEditLiteratur
         Me.txtTitel.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtTitel.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtTitel.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtTitel.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Kein
+        Me.txtTitel.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtTitel.ButtonImageUser = Nothing
         Me.txtTitel.ButtonTabStop = False
         Me.txtTitel.ButtonToolTip = ""
         Me.txtTitel.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtTitel.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Keine
+        Me.txtTitel.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtTitel.ContextMenuInt = Nothing
         Me.txtTitel.DisplayMember = ""
         Me.txtTitel.DisplayText = ""
@@ -1119,7 +1119,7 @@ Partial Class frmEditLiteratur
         Me.txtTitel.TextColor = System.Drawing.Color.Black
         Me.txtTitel.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtTitel.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtTitel.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtTitel.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtTitel.Value = ""
         Me.txtTitel.ValueMember = ""
         '
@@ -1131,12 +1131,12 @@ Partial Class frmEditLiteratur
         Me.txtGUIDLiteratur.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtGUIDLiteratur.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtGUIDLiteratur.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtGUIDLiteratur.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Kein
+        Me.txtGUIDLiteratur.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtGUIDLiteratur.ButtonImageUser = Nothing
         Me.txtGUIDLiteratur.ButtonTabStop = False
         Me.txtGUIDLiteratur.ButtonToolTip = ""
         Me.txtGUIDLiteratur.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtGUIDLiteratur.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Keine
+        Me.txtGUIDLiteratur.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtGUIDLiteratur.ContextMenuInt = Nothing
         Me.txtGUIDLiteratur.DisplayMember = ""
         Me.txtGUIDLiteratur.DisplayText = ""
@@ -1179,7 +1179,7 @@ Partial Class frmEditLiteratur
         Me.txtGUIDLiteratur.TextColor = System.Drawing.Color.Black
         Me.txtGUIDLiteratur.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtGUIDLiteratur.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtGUIDLiteratur.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtGUIDLiteratur.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtGUIDLiteratur.Value = ""
         Me.txtGUIDLiteratur.ValueMember = ""
         '

@@ -95,7 +95,7 @@ Partial Class frmEditLiteraturMapping
         Me.GridGroupingEx.ColumnMinWidth = 80
         Me.GridGroupingEx.Dock = System.Windows.Forms.DockStyle.Fill
         Me.GridGroupingEx.ExcludeColumns = CType(resources.GetObject("GridGroupingEx.ExcludeColumns"), System.Collections.Generic.List(Of String))
-        Me.GridGroupingEx.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.FromList
+        Me.GridGroupingEx.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.DropDown
         Me.GridGroupingEx.FreezeCaption = False
         Me.GridGroupingEx.InternContextmenuOnHeaders_Enabled = False
         Me.GridGroupingEx.InternContextmenuOnHeaders_ShowColumnSchema = False

@@ -359,7 +359,7 @@ Public Class frmEditLiteraturMapping
     End Sub
 
     Private Sub cmdAddLiteratur_Click(sender As Object, e As System.EventArgs) Handles cmdAddLiteratur.Click
-        Dim objList As Components.Forms.frmListSearch = New Components.Forms.frmListSearch("", "")
+        Dim objList As NORNERIO.Standard.Components.Forms.DevEx.frmListSearch = New NORNERIO.Standard.Components.Forms.DevEx.frmListSearch("", "")
         Dim objDataSet As DataSet
 
         ' The button is already disabled without CanEdit. This guard also stops the handler when

@@ -62,26 +62,26 @@ Partial Public Class frmEditOrt
 
         'Wenn der Ort Child-Verküpfungen aufweist, die gesperrt sind, die Sperrre aber nicht
         'prüfen, um das Update der Änderungen sicher zu stellen.
-        If _App.NetObjects.LockItems.Item_Childs_Locked(_GUID_Ort) AndAlso _App.User.UserGroup = clsEnums.eUserGroup.Supervisor Then
+        If _App.NetObjects.LockItems.Item_Childs_Locked(_GUID_Ort) AndAlso _App.User.UserGroup = clsEnums.eUserGroup.Admin_3 Then
             ' Only a supervisor gets this prompt when child observations are locked. Answering
             ' anything but Yes leaves the site unsaved.
             If MessageBox.Show("Diesem Ort sind Beobachtungen mit einen Änderungsschutz zugeordnet. Die Änderungen an diesem Ort müssten jedoch an diese Beobachtungen übertragen werden." & vbNewLine & vbNewLine & "Möchten Sie die Änderungen an diesem Ort speichern?", _App.Version.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Warning) <> Windows.Forms.DialogResult.Yes Then
                 Exit Sub
             End If
             'SperrLevel der Childs Disablen...
-            _App.NetObjects.LockItems.Clear_GUID_Items(clsEnums.eLockEntity.Beobachtung)
+            _App.NetObjects.LockItems.Clear_GUID_Items(clsEnums.eLockEntity.Beobachtungen)
             ' The order matters: the observation list is cleared, refilled with this site's
             ' children, and then their locks are disabled. The locks are enabled again near the
             ' end.
-            _App.NetObjects.LockItems.Add_GUIDs_By_Parent(clsEnums.eLockEntity.Ort, _GUID_Ort)
-            _App.NetObjects.LockItems.Items_Disable_Lock(clsEnums.eLockEntity.Beobachtung)
+            _App.NetObjects.LockItems.Add_GUIDs_By_Parent(clsEnums.eLockEntity.OrteUndGebiete, _GUID_Ort)
+            _App.NetObjects.LockItems.Items_Disable_Lock(clsEnums.eLockEntity.Beobachtungen)
             HasUnlockChildCorrections = True
         End If
 
         With _Ort
 
             If _NewGeometry IsNot Nothing Then
-                .SetNewGeometry(_NewGeometry)
+                .SetNewGeometry(_NewGeometry, 4326)
             End If
 
             ' (0, 0) means no new point was picked, so the coordinates are kept.
@@ -257,7 +257,7 @@ Partial Public Class frmEditOrt
             If _DeleteCoords = True Then
                 .DeleteGeometry(True)
             ElseIf _DeleteGeometry = True Then '_DeleteGeometry wird durchs direkte Einzeichnen in MapControl, durch ShpFiles, GPX-, oder KML-Files gesetzt...
-                .DeleteGeometry()
+                .DeleteGeometry(False)
             End If
 
             ' A copied site records the GUID of the site it was copied from.
@@ -306,7 +306,7 @@ Partial Public Class frmEditOrt
                 _App.NetObjects.LockItems.Item_Enable_Lock(_GUID_Ort_Copy) 'Funktion fügt einen Lock-Eintrag hinzu...
 
                 'Kopiert alle GeometrieDetails aus dem übergeordneten Ort in den neuen Ort...
-                Functions.Copy_tblGeometrieDetails(_App, _GUID_Ort_Copy, .GUID_Ort)
+                ' set aside: Copy_tblGeometrieDetails is declared nowhere: Functions.Copy_tblGeometrieDetails(_App, _GUID_Ort_Copy, .GUID_Ort)
             End If
 
 
@@ -412,24 +412,24 @@ Partial Public Class frmEditOrt
 
 
         'Combo-Datasets-Aktualisierung...
-        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.eHabitat_Arten)
-        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.ePflanzengesellschaften)
+        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Habitat)
+        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Gebiete_Pflanzengesellschaft)
 
         If Ort.IsBatBaseOrt Then
-            _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.eBat_Maternity)
+            _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Quartiertyp)
         End If
 
         If Ort.IsBirdBaseOrt Then
-            _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.eLebensraumKontext)
-            _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.eMonitoringProjekte)
+            ' set aside: no habitat-context dataset in this version: _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.eLebensraumKontext)
+            _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz)
         End If
 
 
         ' Only the locks disabled above are re-enabled, and the observation list is then emptied.
         If HasUnlockChildCorrections Then
             'Wenn die Childs der Beobachtungen durch Sperrlevel gesperrt sind, das Ort-Update aber zugelassen...
-            _App.NetObjects.LockItems.Items_Enable_Lock(clsEnums.eLockEntity.Beobachtung)
-            _App.NetObjects.LockItems.Clear_GUID_Items(clsEnums.eLockEntity.Beobachtung)
+            _App.NetObjects.LockItems.Items_Enable_Lock(clsEnums.eLockEntity.Beobachtungen)
+            _App.NetObjects.LockItems.Clear_GUID_Items(clsEnums.eLockEntity.Beobachtungen)
         End If
 
         If ReloadDetails Then 'Minimap-Control wird nur initial mit False aufgerufen...

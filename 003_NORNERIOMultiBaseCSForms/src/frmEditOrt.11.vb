@@ -228,12 +228,12 @@ Partial Public Class frmEditOrt
     End Sub
 
     Public Sub SearchHerkunft()
-        Dim oForm As frmListSearch
+        Dim oForm As NORNERIO.Standard.Components.Forms.DevEx.frmListSearch
 
         ' A form that cannot be edited opens no search.
         If CanEdit = False Then Exit Sub
 
-        oForm = New frmListSearch(vbNullString, vbNullString)
+        oForm = New NORNERIO.Standard.Components.Forms.DevEx.frmListSearch(vbNullString, vbNullString)
 
         With oForm
             Call _App.NetObjects.Functions.SetStyle_ListSearch(oForm, _App)
@@ -275,17 +275,17 @@ Partial Public Class frmEditOrt
 
         ' The search form is created once and cached in _App.Objects, so every filter is set again
         ' on each call to clear settings left from earlier use.
-        If _App.Objects.Exists(clsApplication_Objects.eObjects.frmSearchArt) = False Then
+        If _App.Objects.Exists(clsApplication_Objects.eObjects.SearchArt) = False Then
             oForm = New frmSearchArt(_App)
-            _App.Objects.AddObject(clsApplication_Objects.eObjects.frmSearchArt, oForm)
+            _App.Objects.AddObject(clsApplication_Objects.eObjects.SearchArt, oForm)
         End If
 
-        oForm = _App.Objects.GetObject(clsApplication_Objects.eObjects.frmSearchArt)
+        oForm = _App.Objects.GetObject(clsApplication_Objects.eObjects.SearchArt)
 
         With oForm
             .UseFilterArtentyp = True
             .CanSearchChilds = False
-            .Kategorie_Init = eKategorie.Fauna
+            .Kategorie_Init = eKategorie.Alle
             .Kategorie_Locked = False
             .Include_DummyArt = False
             .Include_Negativnachweis = False
@@ -323,25 +323,25 @@ Partial Public Class frmEditOrt
         ' The display text follows the configured naming mode. A mode not listed leaves the
         ' previous text.
         Select Case _App.Optionen.Options.ArtDisplayModus
-            Case clsEnums.eArtDisplayModus.BirdBase
+            Case clsEnums.eArtDisplayModus.Art_BirdBase
                 Me.txtArt.Value = _App.NetObjects.ArtData.ArtData(ID).Art_BirdBase
 
-            Case clsEnums.eArtDisplayModus.Deutsch
+            Case clsEnums.eArtDisplayModus.Art_Deutsch
                 Me.txtArt.Value = _App.NetObjects.ArtData.ArtData(ID).Art_Deutsch
 
-            Case clsEnums.eArtDisplayModus.Wissenschaftlich
+            Case clsEnums.eArtDisplayModus.Art_Wissenschaftlich
                 Me.txtArt.Value = _App.NetObjects.ArtData.ArtData(ID).Art_Wissenschaftlich
 
-            Case clsEnums.eArtDisplayModus.German
+            Case clsEnums.eArtDisplayModus.Art_German
                 Me.txtArt.Value = _App.NetObjects.ArtData.ArtData(ID).Art_German
 
-            Case clsEnums.eArtDisplayModus.Subgenus
+            Case clsEnums.eArtDisplayModus.Art_Subgenus
                 Me.txtArt.Value = _App.NetObjects.ArtData.ArtData(ID).Art_Subgenus
 
-            Case clsEnums.eArtDisplayModus.Subgenus_Autor
+            Case clsEnums.eArtDisplayModus.Art_Subgenus_Autor
                 Me.txtArt.Value = _App.NetObjects.ArtData.ArtData(ID).Art_Subgenus_Autor
 
-            Case clsEnums.eArtDisplayModus.Wissenschaftlich_Autor
+            Case clsEnums.eArtDisplayModus.Art_Wissenschaftlich_Autor
                 Me.txtArt.Value = _App.NetObjects.ArtData.ArtData(ID).Art_Wissenschaftlich_Autor
         End Select
 
@@ -366,12 +366,12 @@ Partial Public Class frmEditOrt
             .AllowEdit = CanEdit
 
             ' All four layers are cleared so nothing from an earlier call stays on the map.
-            .ClearGeometries(clsMap.eGeometrieTypes.Orte)
+            .ClearGeometries(clsMap.eGeometrieTypes.Polygons)
             .ClearGeometries(clsMap.eGeometrieTypes.Fundpunkt)
-            .ClearGeometries(clsMap.eGeometrieTypes.FundpunktBuffer)
-            .ClearGeometries(clsMap.eGeometrieTypes.Ort)
+            .ClearGeometries(clsMap.eGeometrieTypes.Lines)
+            .ClearGeometries(clsMap.eGeometrieTypes.Points)
 
-            .MapControlModus = clsMap.eMapControlModus.EditFundpunkt
+            .MapControlModus = clsMap.eMapControlModus.Digitalisierung
             ' The stored fund point is passed as EPSG 4326.
             .SetFundpunkt(Me.ValidFundpunkt.X, Me.ValidFundpunkt.Y, 4326)
 
@@ -438,7 +438,7 @@ Partial Public Class frmEditOrt
     ''' <summary>
     ''' Coordinates are WGS84 degrees. The defaults are Toleranz2 and a raster length of 5.
     ''' </summary>
-    Private Sub SetNewFundpunkt(ByVal xWGS84 As Double, ByVal yWGS84 As Double, Optional ByVal Toleranz As clsEnums.eToleranz = clsEnums.eToleranz.Toleranz2, Optional RasterLength As Integer = 5, Optional DisableMatchCheck As Boolean = False)
+    Private Sub SetNewFundpunkt(ByVal xWGS84 As Double, ByVal yWGS84 As Double, Optional ByVal Toleranz As clsEnums.eToleranz = clsEnums.eToleranz.genau_100_bis_500_m, Optional RasterLength As Integer = 5, Optional DisableMatchCheck As Boolean = False)
         Dim bAcceptPoint As Boolean = True
         Dim sMsg As String
         Dim c As Coordinate
@@ -518,7 +518,7 @@ Partial Public Class frmEditOrt
             End If
 
             Select Case Me.Application.Optionen.Actions.ShapeInfoStdField
-                Case eShapeInfoStdField.ShapeInfo
+                Case eShapeInfoStdField.Region
                     ' The region is filled only when it is empty and ShapeInfo is the configured
                     ' standard field.
                     If Me.txtRegion.Value.Trim = "" Then
@@ -564,7 +564,7 @@ Partial Public Class frmEditOrt
 
     End Sub
 
-    Private Sub SetNewGeometry(ByVal oGeo As Geometry, Optional ByVal Toleranz As clsEnums.eToleranz = clsEnums.eToleranz.Toleranz2, Optional RasterLength As Integer = 5)
+    Private Sub SetNewGeometry(ByVal oGeo As Geometry, Optional ByVal Toleranz As clsEnums.eToleranz = clsEnums.eToleranz.genau_100_bis_500_m, Optional RasterLength As Integer = 5)
         Dim c As Coordinate
         Dim xWGS84 As Double = 0
         Dim yWGS84 As Double = 0

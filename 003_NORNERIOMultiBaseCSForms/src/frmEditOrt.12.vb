@@ -71,7 +71,7 @@ Partial Public Class frmEditOrt
             Exit Sub
         End If
 
-        Dim frm As New NORNERIO.MultiBaseCS.Assistents.frmAssiSelectGPXObject(_App)
+        Dim frm As New NORNERIO.MultiBaseCS.Assistents.DevEx.frmAssiSelectGPXObject(_App)
 
         If frm.ShowDialog(Me) = DialogResult.OK Then
 
@@ -85,13 +85,13 @@ Partial Public Class frmEditOrt
 
                     Dim Projection As New NORNERIO.Standard.GIS.clsProjection
 
-                    If Projection.ProjectGeometry(Geom, frm.EPSG, "4326") = False Then
+                    If Projection.ProjectGeometry(Geom, frm.EPSG, 4326) = False Then
                         Geom = Nothing
                     End If
 
                 End If
 
-                SetNewGeometry(Geom, clsEnums.eToleranz.Precise, 5)
+                SetNewGeometry(Geom, BaseClasses.clsEnums.eToleranz.genau_bis_100_m, 5)
 
                 RefreshGeometryData()
 
@@ -122,7 +122,7 @@ Partial Public Class frmEditOrt
 
                 If Geom Is Nothing Then Exit Sub
 
-                SetNewGeometry(Geom, clsEnums.eToleranz.Precise, 5)
+                SetNewGeometry(Geom, BaseClasses.clsEnums.eToleranz.genau_bis_100_m, 5)
 
                 RefreshGeometryData()
 
@@ -201,7 +201,7 @@ Partial Public Class frmEditOrt
             If ValidFundpunkt IsNot Nothing Then
                 .xWGS84 = ValidFundpunkt.X
                 .yWGS84 = ValidFundpunkt.Y
-                .Raster = ValidFundpunkt.TK25RasterValue(clsEnums.eFundort_TK_Raster.QuadrantenHalb)
+                .Raster = ValidFundpunkt.TK25RasterValue(5)
             Else
                 .xWGS84 = 0
                 .yWGS84 = 0
@@ -215,12 +215,12 @@ Partial Public Class frmEditOrt
                          frmKoordinaten.Result_frmAssiKoordinaten.SetMTB,
                          frmKoordinaten.Result_frmAssiKoordinaten.SetUTM
 
-                        SetNewFundpunkt(.xWGS84, .yWGS84, clsEnums.eToleranz.Precise, 5, False)
+                        SetNewFundpunkt(.xWGS84, .yWGS84, BaseClasses.clsEnums.eToleranz.genau_bis_100_m, 5, False)
                         RefreshGeometryData()
 
                     Case frmKoordinaten.Result_frmAssiKoordinaten.SetRaster
 
-                        Dim Toleranz As clsEnums.eToleranz
+                        Dim Toleranz As BaseClasses.clsEnums.eToleranz
                         Dim iLength As Integer = 0
 
                         iLength = .Raster.Length
@@ -229,22 +229,22 @@ Partial Public Class frmEditOrt
 
                         Select Case iLength
                             Case 0
-                                Toleranz = clsEnums.eToleranz.MTB_genau
+                                Toleranz = BaseClasses.clsEnums.eToleranz.Raster_MTB
                             Case 1
-                                Toleranz = clsEnums.eToleranz.MTB_4er
+                                Toleranz = BaseClasses.clsEnums.eToleranz.Raster_Quadrant
                             Case 2
-                                Toleranz = clsEnums.eToleranz.MTB_16er
+                                Toleranz = BaseClasses.clsEnums.eToleranz.Raster_4tel_Quadrant
                             Case 3
-                                Toleranz = clsEnums.eToleranz.Raster_1minLaenge
+                                Toleranz = BaseClasses.clsEnums.eToleranz.Raster_16tel_Quadrant
                             Case 4
-                                Toleranz = clsEnums.eToleranz.Raster_1minLaenge_10
+                                Toleranz = BaseClasses.clsEnums.eToleranz.genau_500_bis_1000_m
                             Case 5
-                                Toleranz = clsEnums.eToleranz.Raster_halbminLaenge_10
+                                Toleranz = BaseClasses.clsEnums.eToleranz.genau_100_bis_500_m
                             Case Else
-                                Toleranz = clsEnums.eToleranz.Precise
+                                Toleranz = BaseClasses.clsEnums.eToleranz.genau_bis_100_m
                         End Select
 
-                        SetNewFundpunkt(.xWGS84, .yWGS84, clsEnums.eToleranz.Precise, 5, False)
+                        SetNewFundpunkt(.xWGS84, .yWGS84, BaseClasses.clsEnums.eToleranz.genau_bis_100_m, 5, False)
                         RefreshGeometryData()
 
                 End Select
@@ -268,9 +268,9 @@ Partial Public Class frmEditOrt
         Dim PointX As Double
         Dim PointY As Double
 
-        If clsFunctions.String2Dezimalgrad(text, PointX, PointY) = True Then
+        If NORNERIO.Standard.GIS.clsFunctions.String2Dezimalgrad(text, PointX, PointY) = True Then
 
-            SetNewFundpunkt(PointX, PointY, clsEnums.eToleranz.Precise, 5, False)
+            SetNewFundpunkt(PointX, PointY, BaseClasses.clsEnums.eToleranz.genau_bis_100_m, 5, False)
 
             RefreshGeometryData()
 
@@ -313,7 +313,7 @@ Partial Public Class frmEditOrt
         ' Lock and edit-right checks apply to stored sites only.
         If _GUID_Ort.Trim = "" Then
 
-            If _App.User.HasRights(clsEnums.eUserRights.Ort_anlegen, "", strError) = False Then
+            If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.eAddNewOrt, "", strError) = False Then
                 MessageBox.Show(strError, _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Return False
             End If
@@ -326,14 +326,14 @@ Partial Public Class frmEditOrt
                 Return False
             End If
 
-            If _App.User.HasRights(clsEnums.eUserRights.Ort_bearbeiten, _App.User.GetGUID_User(_GUID_Ort, clsUser.eTableType.Ort), strError) = False Then
+            If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.eEditOrt, _App.User.GetGUID_User(_GUID_Ort, clsUser.eTableType.Orte), strError) = False Then
                 MessageBox.Show(strError, _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Return False
             End If
 
             ' Locked child observations block the edit for every group except AKNatSchutz_Admin.
             If _App.NetObjects.LockItems.Item_Childs_Locked(_GUID_Ort) = True Then
-                If _App.User.UserGroup <> clsEnums.eUserGroup.AKNatSchutz_Admin Then
+                If _App.User.UserGroup <> BaseClasses.clsEnums.eUserGroup.Admin_3 Then
                     MessageBox.Show("Diesem Ort sind Beobachtungen mit einen Änderungsschutz zugeordnet." & vbNewLine &
                                     "Sie können die gewählte Aktion daher nicht ausführen.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Return False

@@ -70,7 +70,7 @@ Partial Public Class frmEditOrt
     With Gebiete_Journal
       .Application = _App
       .IsToolbarVisible = True
-      .ID_JournalTyp = eOrtJournalType.GeologieBodenkundeHydrologie
+      .ID_JournalTyp = eOrtJournalType.Gefaehrung
     End With
 
     With Gebiete_Ortstypen
@@ -187,19 +187,19 @@ Partial Public Class frmEditOrt
       ' Pages 5 to 7 share the one journal control. Only the journal type changes, and the grid
       ' must be refreshed after each switch or it keeps showing the previous type's entries.
       Case 5 'Seite Journal Geologie, Bodenkunde, Hydrologie
-        Gebiete_Journal.ID_JournalTyp = eOrtJournalType.GeologieBodenkundeHydrologie
+        Gebiete_Journal.ID_JournalTyp = eOrtJournalType.Gefaehrung
         Gebiete_Journal.RefreshGrid()
         panJournal.Visible = True
 
 
       Case 6 'Seite Journal Bestand, Population, Gefährdung, Schutz
-        Gebiete_Journal.ID_JournalTyp = eOrtJournalType.BestandPopulationGefaehrdungSchutz
+        Gebiete_Journal.ID_JournalTyp = eOrtJournalType.Konflikt
         Gebiete_Journal.RefreshGrid()
         panJournal.Visible = True
 
 
       Case 7 'Seite Journal Sonstiges
-        Gebiete_Journal.ID_JournalTyp = eOrtJournalType.Sonstiges
+        Gebiete_Journal.ID_JournalTyp = eOrtJournalType.Massnahme
         Gebiete_Journal.RefreshGrid()
         panJournal.Visible = True
 
@@ -411,8 +411,8 @@ Partial Public Class frmEditOrt
     With Map
       .AllowEdit = True
 
-      .ClearGeometries(clsMap.eGeometrieTypes.All)
-      .MapControlModus = clsMap.eMapControlModus.Edit
+      ' set aside: clsMap has no all-layers type: .ClearGeometries(clsMap.eGeometrieTypes.All)
+      .MapControlModus = clsMap.eMapControlModus.Digitalisierung
       .AllowUserDrawPolygons = True
       .AllowUserDrawLines = True
       .AllowUserDrawPoints = True
@@ -438,7 +438,7 @@ Partial Public Class frmEditOrt
         If .UserGeometries.Count = 1 Then
           Geometry = .UserGeometries.Item(0)
 
-          SetNewGeometry(Geometry, eToleranz.Maximal, 5)
+          SetNewGeometry(Geometry, eToleranz.ungenau, 5)
           RefreshGeometryData()
         End If
       End If
@@ -456,7 +456,7 @@ Partial Public Class frmEditOrt
     ' Only a user with an owner ID and the Set_Official right may change the status. Anyone else
     ' returns without a message.
     If _App.UserRights.ID_Owner = 0 Then Return
-    If _App.User.HasRights(eUserRights.Set_Official) = False Then Return
+    If _App.User.HasRights(eUserRights.eEditOffiziellStatus) = False Then Return
 
     ' The button stays disabled while the status changes, so a second click cannot run the
     ' switch twice.
@@ -507,7 +507,7 @@ Partial Public Class frmEditOrt
 
     If GUID_Empty(_GUID_Ort) Then Return
     If _App.UserRights.AllowLockItems = False Then Return
-    If _App.User.HasRights(eUserRights.Set_LockedOrt) = False Then Return
+    If _App.User.HasRights(eUserRights.eEditLockStatus) = False Then Return
 
     _btnLockedOrt.Enabled = False
 
@@ -527,7 +527,7 @@ Partial Public Class frmEditOrt
         .Application = _App
 
         'ähnlich wie Füllen der Felder:
-        .ID_Entity = eLockEntity.Biotop
+        .ID_Entity = eLockEntity.OrteUndGebiete
         .GUIDs_Clear()
         .GUID_Add(GUID_Ort)
 

@@ -58,9 +58,9 @@ Partial Public Class frmEditOrt
                         ' The species takes precedence. When both a species and a habitat type are
                         ' set, only the species ID is passed and the habitat type is sent as 0.
                         If intBfNIDArt_local > 0 Then
-                            lngIDOrtFFHBFN = _App.NetObjects.Functions.GetFFHIDOrtBfN(_App, intBfNIDArt_local, 0, Ort.xWGS84, Ort.yWGS84, Ort.GUID_Ort)
+                            ' set aside: the 6-argument FFH place ID generator is declared nowhere: lngIDOrtFFHBFN = _App.NetObjects.Functions.GetFFHIDOrtBfN(_App, intBfNIDArt_local, 0, Ort.xWGS84, Ort.yWGS84, Ort.GUID_Ort)
                         Else
-                            lngIDOrtFFHBFN = _App.NetObjects.Functions.GetFFHIDOrtBfN(_App, 0, intBfNIDLRT_local, Ort.xWGS84, Ort.yWGS84, Ort.GUID_Ort)
+                            ' set aside: the 6-argument FFH place ID generator is declared nowhere: lngIDOrtFFHBFN = _App.NetObjects.Functions.GetFFHIDOrtBfN(_App, 0, intBfNIDLRT_local, Ort.xWGS84, Ort.yWGS84, Ort.GUID_Ort)
                         End If
                         txtIDOrtFFHBFN.Value = lngIDOrtFFHBFN
                     End If
@@ -83,7 +83,7 @@ Partial Public Class frmEditOrt
     ''' site itself are left out.
     ''' </summary>
     Private Sub txtKennungErsatzflaeche_ButtonClick(Sender As Object) Handles txtKennungErsatzflaeche.ButtonClick
-        Dim frmSearch As Standard.Components.Forms.frmListSearch
+        Dim frmSearch As NORNERIO.Standard.Components.Forms.DevEx.frmListSearch
         Dim objDataset As DataSet = Nothing
         Dim objRow As DataRow
 
@@ -94,11 +94,11 @@ Partial Public Class frmEditOrt
                 ' The Access query only filters out NULL IDs. The PostgreSQL and default queries
                 ' also drop empty-string IDs, so empty IDs can appear in the list only under
                 ' Access.
-                Case Standard.BaseClasses.Enums.eDBMS.dbmsAccess
+                Case Standard.BaseClasses.Enums.eDBMS.eAccess
                     objDataset = _App.Database.GetDataset("SELECT Ortsbezeichnung AS Ortsbezeichnung, ID_Ort_FFH_BfN AS Ortskennung " &
                                                           "FROM tblGeometrie WHERE Flag_Deleted=0 AND ID_Art_FFH_BfN = " & CInt(txtIDArtFFHBFN.Value) & " AND GUID_Ort <> " & Standard.Components.clsGlobalFunctions.FormatGUID(Ort.GUID_Ort, _App.Database.OLEDBConnection, ",", True) &
                                                           " AND NOT ID_Ort_FFH_BfN IS NULL ORDER BY Ortsbezeichnung")
-                Case Standard.BaseClasses.Enums.eDBMS.dbmsPostgreSQL
+                Case Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                     objDataset = _App.Database.GetDataset("SELECT Ortsbezeichnung AS Ortsbezeichnung, ID_Ort_FFH_BfN AS Ortskennung " &
                                                           "FROM tblGeometrie WHERE Flag_Deleted=0 AND ID_Art_FFH_BfN = " & CInt(txtIDArtFFHBFN.Value) & " AND GUID_Ort <> " & Standard.Components.clsGlobalFunctions.FormatGUID(Ort.GUID_Ort, _App.Database.OLEDBConnection, ",", True) &
                                                           " AND ID_Ort_FFH_BfN <> '' AND NOT ID_Ort_FFH_BfN IS NULL ORDER BY Ortsbezeichnung")
@@ -116,11 +116,11 @@ Partial Public Class frmEditOrt
             End If
         ElseIf CInt(txtIDLRTFFHBFN.Value) > 0 Then
             Select Case _App.Database.DBMS
-                Case Standard.BaseClasses.Enums.eDBMS.dbmsAccess
+                Case Standard.BaseClasses.Enums.eDBMS.eAccess
                     objDataset = _App.Database.GetDataset("SELECT Ortsbezeichnung AS Ortsbezeichnung, ID_Ort_FFH_BfN AS Ortskennung " &
                                                           "FROM tblGeometrie WHERE Flag_Deleted=0 AND ID_LRT_FFH_BfN = " & CInt(txtIDLRTFFHBFN.Value) & " AND GUID_Ort <> " & Standard.Components.clsGlobalFunctions.FormatGUID(Ort.GUID_Ort, _App.Database.OLEDBConnection, ",", True) &
                                                           " AND NOT ID_Ort_FFH_BfN IS NULL ORDER BY Ortsbezeichnung")
-                Case Standard.BaseClasses.Enums.eDBMS.dbmsPostgreSQL
+                Case Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                     objDataset = _App.Database.GetDataset("SELECT Ortsbezeichnung AS Ortsbezeichnung, ID_Ort_FFH_BfN AS Ortskennung " &
                                                           "FROM tblGeometrie WHERE Flag_Deleted=0 AND ID_LRT_FFH_BfN = " & CInt(txtIDLRTFFHBFN.Value) & " AND GUID_Ort <> " & Standard.Components.clsGlobalFunctions.FormatGUID(Ort.GUID_Ort, _App.Database.OLEDBConnection, ",", True) &
                                                           " AND ID_Ort_FFH_BfN <> '' AND NOT ID_Ort_FFH_BfN IS NULL ORDER BY Ortsbezeichnung")
@@ -147,7 +147,7 @@ Partial Public Class frmEditOrt
         End With
         objDataset.Tables(0).Rows.Add(objRow)
 
-        frmSearch = New Standard.Components.Forms.frmListSearch("", "")
+        frmSearch = New NORNERIO.Standard.Components.Forms.DevEx.frmListSearch("", "")
         _App.NetObjects.Functions.SetStyle_ListSearch(frmSearch, _App)
         With frmSearch
             .SortedColumn = "Ortsbezeichnung"
@@ -183,7 +183,7 @@ Partial Public Class frmEditOrt
     ''' ID_Referenz/ID_Zusatzinfo pair used in the subquery.
     ''' </summary>
     Private Sub txtKennungZusammenlegung_ButtonClick(Sender As Object) Handles txtKennungUrsprungsflaeche.ButtonClick
-        Dim frmSearch As Standard.Components.Forms.frmListSearch
+        Dim frmSearch As NORNERIO.Standard.Components.Forms.DevEx.frmListSearch
         Dim objDataset As DataSet = Nothing
         Dim objRow As DataRow
 
@@ -191,12 +191,12 @@ Partial Public Class frmEditOrt
         ' Access query keeps empty-string IDs that the other queries exclude.
         If CInt(txtIDArtFFHBFN.Value) > 0 Then
             Select Case _App.Database.DBMS
-                Case Standard.BaseClasses.Enums.eDBMS.dbmsAccess
+                Case Standard.BaseClasses.Enums.eDBMS.eAccess
                     objDataset = _App.Database.GetDataset("SELECT Ortsbezeichnung AS Ortsbezeichnung, ID_Ort_FFH_BfN AS Ortskennung " &
                                                           "FROM tblGeometrie WHERE Flag_Deleted=0 AND ID_Art_FFH_BfN = " & CInt(txtIDArtFFHBFN.Value) & " AND GUID_Ort <> " & Standard.Components.clsGlobalFunctions.FormatGUID(Ort.GUID_Ort, _App.Database.OLEDBConnection, ",", True) &
                                                           " AND NOT ID_Ort_FFH_BfN IS NULL " &
                                                           "AND GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieDetails WHERE ID_Referenz=2249 AND ID_Zusatzinfo=123) ORDER BY Ortsbezeichnung")
-                Case Standard.BaseClasses.Enums.eDBMS.dbmsPostgreSQL
+                Case Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                     objDataset = _App.Database.GetDataset("SELECT Ortsbezeichnung AS Ortsbezeichnung, ID_Ort_FFH_BfN AS Ortskennung " &
                                                           "FROM tblGeometrie WHERE Flag_Deleted=0 AND ID_Art_FFH_BfN = " & CInt(txtIDArtFFHBFN.Value) & " AND GUID_Ort <> " & Standard.Components.clsGlobalFunctions.FormatGUID(Ort.GUID_Ort, _App.Database.OLEDBConnection, ",", True) &
                                                           " AND ID_Ort_FFH_BfN <> '' AND NOT ID_Ort_FFH_BfN IS NULL " &
@@ -216,12 +216,12 @@ Partial Public Class frmEditOrt
             End If
         ElseIf CInt(txtIDLRTFFHBFN.Value) > 0 Then
             Select Case _App.Database.DBMS
-                Case Standard.BaseClasses.Enums.eDBMS.dbmsAccess
+                Case Standard.BaseClasses.Enums.eDBMS.eAccess
                     objDataset = _App.Database.GetDataset("SELECT Ortsbezeichnung AS Ortsbezeichnung, ID_Ort_FFH_BfN AS Ortskennung " &
                                                           "FROM tblGeometrie WHERE Flag_Deleted=0 AND ID_LRT_FFH_BfN = " & CInt(txtIDLRTFFHBFN.Value) & " AND GUID_Ort <> " & Standard.Components.clsGlobalFunctions.FormatGUID(Ort.GUID_Ort, _App.Database.OLEDBConnection, ",", True) &
                                                           " AND NOT ID_Ort_FFH_BfN IS NULL " &
                                                           "AND GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrieDetails WHERE ID_Referenz=2249 AND ID_Zusatzinfo=123) ORDER BY Ortsbezeichnung")
-                Case Standard.BaseClasses.Enums.eDBMS.dbmsPostgreSQL
+                Case Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                     objDataset = _App.Database.GetDataset("SELECT Ortsbezeichnung AS Ortsbezeichnung, ID_Ort_FFH_BfN AS Ortskennung " &
                                                           "FROM tblGeometrie WHERE Flag_Deleted=0 AND ID_LRT_FFH_BfN = " & CInt(txtIDLRTFFHBFN.Value) & " AND GUID_Ort <> " & Standard.Components.clsGlobalFunctions.FormatGUID(Ort.GUID_Ort, _App.Database.OLEDBConnection, ",", True) &
                                                           " AND ID_Ort_FFH_BfN <> '' AND NOT ID_Ort_FFH_BfN IS NULL " &
@@ -250,7 +250,7 @@ Partial Public Class frmEditOrt
         End With
         objDataset.Tables(0).Rows.Add(objRow)
 
-        frmSearch = New Standard.Components.Forms.frmListSearch("", "")
+        frmSearch = New NORNERIO.Standard.Components.Forms.DevEx.frmListSearch("", "")
         _App.NetObjects.Functions.SetStyle_ListSearch(frmSearch, _App)
         With frmSearch
             .SortedColumn = "Ortsbezeichnung"

@@ -51,7 +51,7 @@ Partial Class frmEditOrt
         txtKennungUrsprungsflaeche.TextColor = Color.Black
         txtKennungUrsprungsflaeche.TextReadOnlyBackColor = Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         txtKennungUrsprungsflaeche.TextReadOnlyColor = Color.Black
-        txtKennungUrsprungsflaeche.Type = NORNERIO.Standard.Controls.Eingabe.eType.Query
+        txtKennungUrsprungsflaeche.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         txtKennungUrsprungsflaeche.Value = ""
         txtKennungUrsprungsflaeche.ValueMember = ""
         '
@@ -64,7 +64,7 @@ Partial Class frmEditOrt
         txtVerlustgruende.CharacterCasing = CharacterCasing.Normal
         txtVerlustgruende.DataFilter = ""
         txtVerlustgruende.DataTable = Nothing
-        txtVerlustgruende.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.LayerFields
+        txtVerlustgruende.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         txtVerlustgruende.DisplayMember = ""
         txtVerlustgruende.Dock = DockStyle.Fill
         txtVerlustgruende.ExcludeSearchColumns = CType(resources.GetObject("txtVerlustgruende.ExcludeSearchColumns"), List(Of String))
@@ -86,7 +86,7 @@ Partial Class frmEditOrt
         txtVerlustgruende.Label = "Lage im FFH-Gebiet"
         txtVerlustgruende.LabelWidth = 150
         txtVerlustgruende.ListTimerInterval = 400
-        txtVerlustgruende.ListToolTipsDelay = 0
+        txtVerlustgruende.ListToolTipsDelay = 1000
         txtVerlustgruende.ListToolTipsPositionDelta_X = 10
         txtVerlustgruende.ListToolTipsPositionDelta_Y = 24
         txtVerlustgruende.Location = New Point(204, 316)
@@ -107,12 +107,12 @@ Partial Class frmEditOrt
         txtVerlustgruende.TagExt = Nothing
         txtVerlustgruende.TextActiveBackColor = Color.White
         txtVerlustgruende.TextBackColor = Color.White
-        txtVerlustgruende.TextBorderColor = New System.Nullable(Of Color)()
+        txtVerlustgruende.TextBorderColor = Color.Empty
         txtVerlustgruende.TextColor = Color.Black
         txtVerlustgruende.TextReadOnlyBackColor = Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         txtVerlustgruende.TextReadOnlyColor = Color.Black
         txtVerlustgruende.Ticks = 0L
-        txtVerlustgruende.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Query
+        txtVerlustgruende.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         txtVerlustgruende.Value = ""
         txtVerlustgruende.ValueMember = ""
         txtVerlustgruende.VisibleColumns = CType(resources.GetObject("txtVerlustgruende.VisibleColumns"), List(Of String))
@@ -198,12 +198,12 @@ Partial Class frmEditOrt
         txtVerlustzeitpunkt.AutoCompleteMode = AutoCompleteMode.None
         txtVerlustzeitpunkt.AutoSizeMode = AutoSizeMode.GrowAndShrink
         txtVerlustzeitpunkt.BackGroundColor = Color.Empty
-        txtVerlustzeitpunkt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Ellipsis
+        txtVerlustzeitpunkt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         txtVerlustzeitpunkt.ButtonImageUser = Nothing
         txtVerlustzeitpunkt.ButtonTabStop = False
         txtVerlustzeitpunkt.ButtonToolTip = "Verlustzeitpunkt auswählen"
         txtVerlustzeitpunkt.CharacterCasing = CharacterCasing.Normal
-        txtVerlustzeitpunkt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.None
+        txtVerlustzeitpunkt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         txtVerlustzeitpunkt.ContextMenuInt = Nothing
         txtVerlustzeitpunkt.DisplayMember = ""
         txtVerlustzeitpunkt.DisplayText = ""
@@ -252,7 +252,7 @@ Partial Class frmEditOrt
         txtVerlustzeitpunkt.TextColor = Color.Black
         txtVerlustzeitpunkt.TextReadOnlyBackColor = Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         txtVerlustzeitpunkt.TextReadOnlyColor = Color.Black
-        txtVerlustzeitpunkt.Type = NORNERIO.Standard.Controls.Eingabe.eType.Date
+        txtVerlustzeitpunkt.Type = NORNERIO.Standard.Controls.Eingabe.eType.Datum
         txtVerlustzeitpunkt.Value = ""
         txtVerlustzeitpunkt.ValueMember = ""
         '
@@ -264,12 +264,12 @@ Partial Class frmEditOrt
         txtZusatzinfosVerlust.AutoCompleteMode = AutoCompleteMode.None
         txtZusatzinfosVerlust.AutoSizeMode = AutoSizeMode.GrowAndShrink
         txtZusatzinfosVerlust.BackGroundColor = Color.Empty
-        txtZusatzinfosVerlust.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Ellipsis
+        txtZusatzinfosVerlust.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         txtZusatzinfosVerlust.ButtonImageUser = Nothing
         txtZusatzinfosVerlust.ButtonTabStop = False
         txtZusatzinfosVerlust.ButtonToolTip = "ID_Ort FFH-BfN erzeugen"
         txtZusatzinfosVerlust.CharacterCasing = CharacterCasing.Normal
-        txtZusatzinfosVerlust.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.None
+        txtZusatzinfosVerlust.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         txtZusatzinfosVerlust.ContextMenuInt = Nothing
         txtZusatzinfosVerlust.DisplayMember = ""
         txtZusatzinfosVerlust.DisplayText = ""
@@ -318,7 +318,7 @@ Partial Class frmEditOrt
         txtZusatzinfosVerlust.TextColor = Color.Black
         txtZusatzinfosVerlust.TextReadOnlyBackColor = Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         txtZusatzinfosVerlust.TextReadOnlyColor = Color.Black
-        txtZusatzinfosVerlust.Type = NORNERIO.Standard.Controls.Eingabe.eType.Query
+        txtZusatzinfosVerlust.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         txtZusatzinfosVerlust.Value = ""
         txtZusatzinfosVerlust.ValueMember = ""
         '
@@ -330,12 +330,12 @@ Partial Class frmEditOrt
         txtKennungErsatzflaeche.AutoCompleteMode = AutoCompleteMode.None
         txtKennungErsatzflaeche.AutoSizeMode = AutoSizeMode.GrowAndShrink
         txtKennungErsatzflaeche.BackGroundColor = Color.Empty
-        txtKennungErsatzflaeche.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Ellipsis
+        txtKennungErsatzflaeche.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         txtKennungErsatzflaeche.ButtonImageUser = Nothing
         txtKennungErsatzflaeche.ButtonTabStop = False
         txtKennungErsatzflaeche.ButtonToolTip = "Ersatz-/Vorführungsfläche auswählen"
         txtKennungErsatzflaeche.CharacterCasing = CharacterCasing.Normal
-        txtKennungErsatzflaeche.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.None
+        txtKennungErsatzflaeche.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         txtKennungErsatzflaeche.ContextMenuInt = Nothing
         txtKennungErsatzflaeche.DisplayMember = ""
         txtKennungErsatzflaeche.DisplayText = ""
@@ -384,7 +384,7 @@ Partial Class frmEditOrt
         txtKennungErsatzflaeche.TextColor = Color.Black
         txtKennungErsatzflaeche.TextReadOnlyBackColor = Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         txtKennungErsatzflaeche.TextReadOnlyColor = Color.Black
-        txtKennungErsatzflaeche.Type = NORNERIO.Standard.Controls.Eingabe.eType.Query
+        txtKennungErsatzflaeche.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         txtKennungErsatzflaeche.Value = ""
         txtKennungErsatzflaeche.ValueMember = ""
         '
@@ -396,12 +396,12 @@ Partial Class frmEditOrt
         txtErsatzzeitpunkt.AutoCompleteMode = AutoCompleteMode.None
         txtErsatzzeitpunkt.AutoSizeMode = AutoSizeMode.GrowAndShrink
         txtErsatzzeitpunkt.BackGroundColor = Color.Empty
-        txtErsatzzeitpunkt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Ellipsis
+        txtErsatzzeitpunkt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         txtErsatzzeitpunkt.ButtonImageUser = Nothing
         txtErsatzzeitpunkt.ButtonTabStop = False
         txtErsatzzeitpunkt.ButtonToolTip = "Ersatzzeitpunkt auswählen"
         txtErsatzzeitpunkt.CharacterCasing = CharacterCasing.Normal
-        txtErsatzzeitpunkt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.None
+        txtErsatzzeitpunkt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         txtErsatzzeitpunkt.ContextMenuInt = Nothing
         txtErsatzzeitpunkt.DisplayMember = ""
         txtErsatzzeitpunkt.DisplayText = ""
@@ -450,7 +450,7 @@ Partial Class frmEditOrt
         txtErsatzzeitpunkt.TextColor = Color.Black
         txtErsatzzeitpunkt.TextReadOnlyBackColor = Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         txtErsatzzeitpunkt.TextReadOnlyColor = Color.Black
-        txtErsatzzeitpunkt.Type = NORNERIO.Standard.Controls.Eingabe.eType.Date
+        txtErsatzzeitpunkt.Type = NORNERIO.Standard.Controls.Eingabe.eType.Datum
         txtErsatzzeitpunkt.Value = ""
         txtErsatzzeitpunkt.ValueMember = ""
         '
@@ -463,7 +463,7 @@ Partial Class frmEditOrt
         txtErloschen.CharacterCasing = CharacterCasing.Normal
         txtErloschen.DataFilter = ""
         txtErloschen.DataTable = Nothing
-        txtErloschen.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.LayerFields
+        txtErloschen.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         txtErloschen.DisplayMember = ""
         txtErloschen.Dock = DockStyle.Fill
         txtErloschen.ExcludeSearchColumns = CType(resources.GetObject("txtErloschen.ExcludeSearchColumns"), List(Of String))
@@ -485,7 +485,7 @@ Partial Class frmEditOrt
         txtErloschen.Label = "Lage im FFH-Gebiet"
         txtErloschen.LabelWidth = 150
         txtErloschen.ListTimerInterval = 400
-        txtErloschen.ListToolTipsDelay = 0
+        txtErloschen.ListToolTipsDelay = 1000
         txtErloschen.ListToolTipsPositionDelta_X = 10
         txtErloschen.ListToolTipsPositionDelta_Y = 24
         txtErloschen.Location = New Point(204, 268)
@@ -506,12 +506,12 @@ Partial Class frmEditOrt
         txtErloschen.TagExt = Nothing
         txtErloschen.TextActiveBackColor = Color.White
         txtErloschen.TextBackColor = Color.White
-        txtErloschen.TextBorderColor = New System.Nullable(Of Color)()
+        txtErloschen.TextBorderColor = Color.Empty
         txtErloschen.TextColor = Color.Black
         txtErloschen.TextReadOnlyBackColor = Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         txtErloschen.TextReadOnlyColor = Color.Black
         txtErloschen.Ticks = 0L
-        txtErloschen.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Query
+        txtErloschen.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         txtErloschen.Value = ""
         txtErloschen.ValueMember = ""
         txtErloschen.VisibleColumns = CType(resources.GetObject("txtErloschen.VisibleColumns"), List(Of String))
@@ -526,7 +526,7 @@ Partial Class frmEditOrt
         txtLandesmonitoring.CharacterCasing = CharacterCasing.Normal
         txtLandesmonitoring.DataFilter = ""
         txtLandesmonitoring.DataTable = Nothing
-        txtLandesmonitoring.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.LayerFields
+        txtLandesmonitoring.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         txtLandesmonitoring.DisplayMember = ""
         txtLandesmonitoring.Dock = DockStyle.Fill
         txtLandesmonitoring.ExcludeSearchColumns = CType(resources.GetObject("txtLandesmonitoring.ExcludeSearchColumns"), List(Of String))
@@ -548,7 +548,7 @@ Partial Class frmEditOrt
         txtLandesmonitoring.Label = "Lage im FFH-Gebiet"
         txtLandesmonitoring.LabelWidth = 150
         txtLandesmonitoring.ListTimerInterval = 400
-        txtLandesmonitoring.ListToolTipsDelay = 0
+        txtLandesmonitoring.ListToolTipsDelay = 1000
         txtLandesmonitoring.ListToolTipsPositionDelta_X = 10
         txtLandesmonitoring.ListToolTipsPositionDelta_Y = 24
         txtLandesmonitoring.Location = New Point(204, 244)
@@ -569,12 +569,12 @@ Partial Class frmEditOrt
         txtLandesmonitoring.TagExt = Nothing
         txtLandesmonitoring.TextActiveBackColor = Color.White
         txtLandesmonitoring.TextBackColor = Color.White
-        txtLandesmonitoring.TextBorderColor = New System.Nullable(Of Color)()
+        txtLandesmonitoring.TextBorderColor = Color.Empty
         txtLandesmonitoring.TextColor = Color.Black
         txtLandesmonitoring.TextReadOnlyBackColor = Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         txtLandesmonitoring.TextReadOnlyColor = Color.Black
         txtLandesmonitoring.Ticks = 0L
-        txtLandesmonitoring.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Query
+        txtLandesmonitoring.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         txtLandesmonitoring.Value = ""
         txtLandesmonitoring.ValueMember = ""
         txtLandesmonitoring.VisibleColumns = CType(resources.GetObject("txtLandesmonitoring.VisibleColumns"), List(Of String))
@@ -589,7 +589,7 @@ Partial Class frmEditOrt
         txtBundesmonitoring.CharacterCasing = CharacterCasing.Normal
         txtBundesmonitoring.DataFilter = ""
         txtBundesmonitoring.DataTable = Nothing
-        txtBundesmonitoring.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.LayerFields
+        txtBundesmonitoring.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         txtBundesmonitoring.DisplayMember = ""
         txtBundesmonitoring.Dock = DockStyle.Fill
         txtBundesmonitoring.ExcludeSearchColumns = CType(resources.GetObject("txtBundesmonitoring.ExcludeSearchColumns"), List(Of String))
@@ -611,7 +611,7 @@ Partial Class frmEditOrt
         txtBundesmonitoring.Label = "Lage im FFH-Gebiet"
         txtBundesmonitoring.LabelWidth = 150
         txtBundesmonitoring.ListTimerInterval = 400
-        txtBundesmonitoring.ListToolTipsDelay = 0
+        txtBundesmonitoring.ListToolTipsDelay = 1000
         txtBundesmonitoring.ListToolTipsPositionDelta_X = 10
         txtBundesmonitoring.ListToolTipsPositionDelta_Y = 24
         txtBundesmonitoring.Location = New Point(204, 220)
@@ -632,12 +632,12 @@ Partial Class frmEditOrt
         txtBundesmonitoring.TagExt = Nothing
         txtBundesmonitoring.TextActiveBackColor = Color.White
         txtBundesmonitoring.TextBackColor = Color.White
-        txtBundesmonitoring.TextBorderColor = New System.Nullable(Of Color)()
+        txtBundesmonitoring.TextBorderColor = Color.Empty
         txtBundesmonitoring.TextColor = Color.Black
         txtBundesmonitoring.TextReadOnlyBackColor = Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         txtBundesmonitoring.TextReadOnlyColor = Color.Black
         txtBundesmonitoring.Ticks = 0L
-        txtBundesmonitoring.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Query
+        txtBundesmonitoring.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         txtBundesmonitoring.Value = ""
         txtBundesmonitoring.ValueMember = ""
         txtBundesmonitoring.VisibleColumns = CType(resources.GetObject("txtBundesmonitoring.VisibleColumns"), List(Of String))
@@ -652,7 +652,7 @@ Partial Class frmEditOrt
         txtLageFFHGebiet.CharacterCasing = CharacterCasing.Normal
         txtLageFFHGebiet.DataFilter = ""
         txtLageFFHGebiet.DataTable = Nothing
-        txtLageFFHGebiet.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.LayerFields
+        txtLageFFHGebiet.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         txtLageFFHGebiet.DisplayMember = ""
         txtLageFFHGebiet.Dock = DockStyle.Fill
         txtLageFFHGebiet.ExcludeSearchColumns = CType(resources.GetObject("txtLageFFHGebiet.ExcludeSearchColumns"), List(Of String))
@@ -674,7 +674,7 @@ Partial Class frmEditOrt
         txtLageFFHGebiet.Label = "Lage im FFH-Gebiet"
         txtLageFFHGebiet.LabelWidth = 150
         txtLageFFHGebiet.ListTimerInterval = 400
-        txtLageFFHGebiet.ListToolTipsDelay = 0
+        txtLageFFHGebiet.ListToolTipsDelay = 1000
         txtLageFFHGebiet.ListToolTipsPositionDelta_X = 10
         txtLageFFHGebiet.ListToolTipsPositionDelta_Y = 24
         txtLageFFHGebiet.Location = New Point(204, 196)
@@ -695,12 +695,12 @@ Partial Class frmEditOrt
         txtLageFFHGebiet.TagExt = Nothing
         txtLageFFHGebiet.TextActiveBackColor = Color.White
         txtLageFFHGebiet.TextBackColor = Color.White
-        txtLageFFHGebiet.TextBorderColor = New System.Nullable(Of Color)()
+        txtLageFFHGebiet.TextBorderColor = Color.Empty
         txtLageFFHGebiet.TextColor = Color.Black
         txtLageFFHGebiet.TextReadOnlyBackColor = Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         txtLageFFHGebiet.TextReadOnlyColor = Color.Black
         txtLageFFHGebiet.Ticks = 0L
-        txtLageFFHGebiet.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Query
+        txtLageFFHGebiet.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         txtLageFFHGebiet.Value = ""
         txtLageFFHGebiet.ValueMember = ""
         txtLageFFHGebiet.VisibleColumns = CType(resources.GetObject("txtLageFFHGebiet.VisibleColumns"), List(Of String))
@@ -714,12 +714,12 @@ Partial Class frmEditOrt
         txtIDOrtFFHLand.AutoCompleteMode = AutoCompleteMode.None
         txtIDOrtFFHLand.AutoSizeMode = AutoSizeMode.GrowAndShrink
         txtIDOrtFFHLand.BackGroundColor = Color.Empty
-        txtIDOrtFFHLand.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Ellipsis
+        txtIDOrtFFHLand.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         txtIDOrtFFHLand.ButtonImageUser = Nothing
         txtIDOrtFFHLand.ButtonTabStop = False
         txtIDOrtFFHLand.ButtonToolTip = "ID_Ort FFH-BfN erzeugen"
         txtIDOrtFFHLand.CharacterCasing = CharacterCasing.Normal
-        txtIDOrtFFHLand.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.None
+        txtIDOrtFFHLand.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         txtIDOrtFFHLand.ContextMenuInt = Nothing
         txtIDOrtFFHLand.DisplayMember = ""
         txtIDOrtFFHLand.DisplayText = ""
@@ -768,7 +768,7 @@ Partial Class frmEditOrt
         txtIDOrtFFHLand.TextColor = Color.Black
         txtIDOrtFFHLand.TextReadOnlyBackColor = Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         txtIDOrtFFHLand.TextReadOnlyColor = Color.Black
-        txtIDOrtFFHLand.Type = NORNERIO.Standard.Controls.Eingabe.eType.Query
+        txtIDOrtFFHLand.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         txtIDOrtFFHLand.Value = ""
         txtIDOrtFFHLand.ValueMember = ""
         '
@@ -781,7 +781,7 @@ Partial Class frmEditOrt
         txtIDArtFFHBFN.CharacterCasing = CharacterCasing.Normal
         txtIDArtFFHBFN.DataFilter = ""
         txtIDArtFFHBFN.DataTable = Nothing
-        txtIDArtFFHBFN.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.LayerFields
+        txtIDArtFFHBFN.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         txtIDArtFFHBFN.DisplayMember = ""
         txtIDArtFFHBFN.Dock = DockStyle.Fill
         txtIDArtFFHBFN.ExcludeSearchColumns = CType(resources.GetObject("txtIDArtFFHBFN.ExcludeSearchColumns"), List(Of String))
@@ -803,7 +803,7 @@ Partial Class frmEditOrt
         txtIDArtFFHBFN.Label = "Monitoring Art"
         txtIDArtFFHBFN.LabelWidth = 150
         txtIDArtFFHBFN.ListTimerInterval = 400
-        txtIDArtFFHBFN.ListToolTipsDelay = 0
+        txtIDArtFFHBFN.ListToolTipsDelay = 1000
         txtIDArtFFHBFN.ListToolTipsPositionDelta_X = 10
         txtIDArtFFHBFN.ListToolTipsPositionDelta_Y = 24
         txtIDArtFFHBFN.Location = New Point(204, 4)
@@ -824,12 +824,12 @@ Partial Class frmEditOrt
         txtIDArtFFHBFN.TagExt = Nothing
         txtIDArtFFHBFN.TextActiveBackColor = Color.White
         txtIDArtFFHBFN.TextBackColor = Color.White
-        txtIDArtFFHBFN.TextBorderColor = New System.Nullable(Of Color)()
+        txtIDArtFFHBFN.TextBorderColor = Color.Empty
         txtIDArtFFHBFN.TextColor = Color.Black
         txtIDArtFFHBFN.TextReadOnlyBackColor = Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         txtIDArtFFHBFN.TextReadOnlyColor = Color.Black
         txtIDArtFFHBFN.Ticks = 0L
-        txtIDArtFFHBFN.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Query
+        txtIDArtFFHBFN.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         txtIDArtFFHBFN.Value = ""
         txtIDArtFFHBFN.ValueMember = ""
         txtIDArtFFHBFN.VisibleColumns = CType(resources.GetObject("txtIDArtFFHBFN.VisibleColumns"), List(Of String))
@@ -844,7 +844,7 @@ Partial Class frmEditOrt
         txtIDLRTFFHBFN.CharacterCasing = CharacterCasing.Normal
         txtIDLRTFFHBFN.DataFilter = ""
         txtIDLRTFFHBFN.DataTable = Nothing
-        txtIDLRTFFHBFN.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.LayerFields
+        txtIDLRTFFHBFN.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         txtIDLRTFFHBFN.DisplayMember = ""
         txtIDLRTFFHBFN.Dock = DockStyle.Fill
         txtIDLRTFFHBFN.ExcludeSearchColumns = CType(resources.GetObject("txtIDLRTFFHBFN.ExcludeSearchColumns"), List(Of String))
@@ -866,7 +866,7 @@ Partial Class frmEditOrt
         txtIDLRTFFHBFN.Label = "Monitoring LRT"
         txtIDLRTFFHBFN.LabelWidth = 150
         txtIDLRTFFHBFN.ListTimerInterval = 400
-        txtIDLRTFFHBFN.ListToolTipsDelay = 0
+        txtIDLRTFFHBFN.ListToolTipsDelay = 1000
         txtIDLRTFFHBFN.ListToolTipsPositionDelta_X = 10
         txtIDLRTFFHBFN.ListToolTipsPositionDelta_Y = 24
         txtIDLRTFFHBFN.Location = New Point(204, 28)

@@ -30,7 +30,7 @@ Partial Public Class frmEditOrt
             ' The journal panel serves three pages, and its journal type tells them apart.
             If panJournal.Visible = True Then
                 Select Case Gebiete_Journal.ID_JournalTyp
-                    Case clsEnums.eOrtJournalType.Gefaehrdung : Return ePages.Gefaehrdungen
+                    Case clsEnums.eOrtJournalType.Gefaehrung : Return ePages.Gefaehrdungen
                     Case clsEnums.eOrtJournalType.Konflikt : Return ePages.Konflikte
                     Case clsEnums.eOrtJournalType.Massnahme : Return ePages.Massnahmen
                 End Select
@@ -105,7 +105,7 @@ Partial Public Class frmEditOrt
         End Get
     End Property
 
-    Private ReadOnly Property Functions As clsFunctions
+    Private ReadOnly Property Functions As NORNERIO.MultiBaseCS.BaseClasses.clsFunctions
         Get
             Return _App.NetObjects.Functions
         End Get
@@ -170,7 +170,7 @@ Partial Public Class frmEditOrt
     Private ReadOnly Property CanEdit As Boolean
         Get
             If _Ort Is Nothing Then
-                If _App.User.HasRights(clsEnums.eUserRights.Orte_Bearbeitung, "", "", "") = False Then
+                If _App.User.HasRights(clsEnums.eUserRights.eEditOrt, "", "", "") = False Then
                     _CanEditText = "Sie besitzen keine Rechte einen neuen Ort anzulegen."
                     Return False
                 End If

@@ -8,9 +8,7 @@ Partial Public Class frmEditOrt
     Inherits ComponentFactory.Krypton.Toolkit.KryptonForm
 
 #Region "Eigenschaften"
-    Public Property IsShowZusatzfelder As Boolean
 
-    Public Property Application As clsApplication
 #End Region
 
     ''' <summary>

@@ -28,7 +28,7 @@ Partial Class frmEditOrt
         Me.txtOrtsstatus.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtOrtsstatus.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtOrtsstatus.Ticks = CType(0, Long)
-        Me.txtOrtsstatus.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Textfeld
+        Me.txtOrtsstatus.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtOrtsstatus.Value = ""
         Me.txtOrtsstatus.ValueMember = ""
         Me.txtOrtsstatus.VisibleColumns = CType(resources.GetObject("txtOrtsstatus.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -44,12 +44,12 @@ Partial Class frmEditOrt
         Me.txtKastennummer.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtKastennummer.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtKastennummer.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtKastennummer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtKastennummer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtKastennummer.ButtonImageUser = Nothing
         Me.txtKastennummer.ButtonTabStop = False
         Me.txtKastennummer.ButtonToolTip = ""
         Me.txtKastennummer.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtKastennummer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Uneindeutig
+        Me.txtKastennummer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
         Me.txtKastennummer.ContextMenuInt = Nothing
         Me.txtKastennummer.DisplayMember = ""
         Me.txtKastennummer.DisplayText = ""
@@ -97,7 +97,7 @@ Partial Class frmEditOrt
         Me.txtKastennummer.TextColor = System.Drawing.Color.Black
         Me.txtKastennummer.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtKastennummer.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtKastennummer.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textfeld
+        Me.txtKastennummer.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtKastennummer.Value = ""
         Me.txtKastennummer.ValueMember = ""
         '
@@ -112,7 +112,7 @@ Partial Class frmEditOrt
         Me.txtKastentyp.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtKastentyp.DataFilter = ""
         Me.txtKastentyp.DataTable = Nothing
-        Me.txtKastentyp.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Standard
+        Me.txtKastentyp.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtKastentyp.DisplayMember = ""
         Me.txtKastentyp.ExcludeSearchColumns = CType(resources.GetObject("txtKastentyp.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtKastentyp.InfoText = ""
@@ -159,7 +159,7 @@ Partial Class frmEditOrt
         Me.txtKastentyp.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtKastentyp.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtKastentyp.Ticks = CType(0, Long)
-        Me.txtKastentyp.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Textfeld
+        Me.txtKastentyp.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtKastentyp.Value = ""
         Me.txtKastentyp.ValueMember = ""
         Me.txtKastentyp.VisibleColumns = CType(resources.GetObject("txtKastentyp.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -176,7 +176,7 @@ Partial Class frmEditOrt
         Me.txtEinzugsgebiet.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtEinzugsgebiet.DataFilter = ""
         Me.txtEinzugsgebiet.DataTable = Nothing
-        Me.txtEinzugsgebiet.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Standard
+        Me.txtEinzugsgebiet.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtEinzugsgebiet.DisplayMember = ""
         Me.txtEinzugsgebiet.ExcludeSearchColumns = CType(resources.GetObject("txtEinzugsgebiet.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtEinzugsgebiet.InfoText = ""
@@ -223,7 +223,7 @@ Partial Class frmEditOrt
         Me.txtEinzugsgebiet.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtEinzugsgebiet.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtEinzugsgebiet.Ticks = CType(0, Long)
-        Me.txtEinzugsgebiet.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Textfeld
+        Me.txtEinzugsgebiet.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtEinzugsgebiet.Value = ""
         Me.txtEinzugsgebiet.ValueMember = ""
         Me.txtEinzugsgebiet.VisibleColumns = CType(resources.GetObject("txtEinzugsgebiet.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -240,7 +240,7 @@ Partial Class frmEditOrt
         Me.txtGewaesser.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtGewaesser.DataFilter = ""
         Me.txtGewaesser.DataTable = Nothing
-        Me.txtGewaesser.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Standard
+        Me.txtGewaesser.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtGewaesser.DisplayMember = ""
         Me.txtGewaesser.ExcludeSearchColumns = CType(resources.GetObject("txtGewaesser.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtGewaesser.InfoText = ""
@@ -287,7 +287,7 @@ Partial Class frmEditOrt
         Me.txtGewaesser.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtGewaesser.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtGewaesser.Ticks = CType(0, Long)
-        Me.txtGewaesser.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Textfeld
+        Me.txtGewaesser.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtGewaesser.Value = ""
         Me.txtGewaesser.ValueMember = ""
         Me.txtGewaesser.VisibleColumns = CType(resources.GetObject("txtGewaesser.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -302,7 +302,7 @@ Partial Class frmEditOrt
         Me.txtBetreuer.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtBetreuer.DataFilter = ""
         Me.txtBetreuer.DataTable = Nothing
-        Me.txtBetreuer.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Standard
+        Me.txtBetreuer.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtBetreuer.DisplayMember = ""
         Me.txtBetreuer.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtBetreuer.ExcludeSearchColumns = CType(resources.GetObject("txtBetreuer.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -350,7 +350,7 @@ Partial Class frmEditOrt
         Me.txtBetreuer.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBetreuer.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtBetreuer.Ticks = CType(0, Long)
-        Me.txtBetreuer.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Textfeld
+        Me.txtBetreuer.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtBetreuer.Value = ""
         Me.txtBetreuer.ValueMember = ""
         Me.txtBetreuer.VisibleColumns = CType(resources.GetObject("txtBetreuer.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -365,7 +365,7 @@ Partial Class frmEditOrt
         Me.txtLandschaftstyp.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtLandschaftstyp.DataFilter = ""
         Me.txtLandschaftstyp.DataTable = Nothing
-        Me.txtLandschaftstyp.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Standard
+        Me.txtLandschaftstyp.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtLandschaftstyp.DisplayMember = ""
         Me.txtLandschaftstyp.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtLandschaftstyp.ExcludeSearchColumns = CType(resources.GetObject("txtLandschaftstyp.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -413,7 +413,7 @@ Partial Class frmEditOrt
         Me.txtLandschaftstyp.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtLandschaftstyp.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtLandschaftstyp.Ticks = CType(0, Long)
-        Me.txtLandschaftstyp.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Textfeld
+        Me.txtLandschaftstyp.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtLandschaftstyp.Value = ""
         Me.txtLandschaftstyp.ValueMember = ""
         Me.txtLandschaftstyp.VisibleColumns = CType(resources.GetObject("txtLandschaftstyp.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -430,7 +430,7 @@ Partial Class frmEditOrt
         Me.txtNaturraum.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtNaturraum.DataFilter = ""
         Me.txtNaturraum.DataTable = Nothing
-        Me.txtNaturraum.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Standard
+        Me.txtNaturraum.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtNaturraum.DisplayMember = ""
         Me.txtNaturraum.ExcludeSearchColumns = CType(resources.GetObject("txtNaturraum.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtNaturraum.InfoText = ""
@@ -477,7 +477,7 @@ Partial Class frmEditOrt
         Me.txtNaturraum.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtNaturraum.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtNaturraum.Ticks = CType(0, Long)
-        Me.txtNaturraum.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Textfeld
+        Me.txtNaturraum.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtNaturraum.Value = ""
         Me.txtNaturraum.ValueMember = ""
         Me.txtNaturraum.VisibleColumns = CType(resources.GetObject("txtNaturraum.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -494,7 +494,7 @@ Partial Class frmEditOrt
         Me.txtGewaessertyp.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtGewaessertyp.DataFilter = ""
         Me.txtGewaessertyp.DataTable = Nothing
-        Me.txtGewaessertyp.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Standard
+        Me.txtGewaessertyp.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtGewaessertyp.DisplayMember = ""
         Me.txtGewaessertyp.ExcludeSearchColumns = CType(resources.GetObject("txtGewaessertyp.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtGewaessertyp.InfoText = ""
@@ -541,7 +541,7 @@ Partial Class frmEditOrt
         Me.txtGewaessertyp.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtGewaessertyp.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtGewaessertyp.Ticks = CType(0, Long)
-        Me.txtGewaessertyp.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Textfeld
+        Me.txtGewaessertyp.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtGewaessertyp.Value = ""
         Me.txtGewaessertyp.ValueMember = ""
         Me.txtGewaessertyp.VisibleColumns = CType(resources.GetObject("txtGewaessertyp.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -753,12 +753,12 @@ Partial Class frmEditOrt
         Me.txtShapeInfo.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtShapeInfo.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtShapeInfo.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtShapeInfo.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtShapeInfo.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtShapeInfo.ButtonImageUser = Nothing
         Me.txtShapeInfo.ButtonTabStop = False
         Me.txtShapeInfo.ButtonToolTip = ""
         Me.txtShapeInfo.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtShapeInfo.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Uneindeutig
+        Me.txtShapeInfo.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
         Me.txtShapeInfo.ContextMenuInt = Nothing
         Me.txtShapeInfo.DisplayMember = ""
         Me.txtShapeInfo.DisplayText = ""
@@ -806,7 +806,7 @@ Partial Class frmEditOrt
         Me.txtShapeInfo.TextColor = System.Drawing.Color.Black
         Me.txtShapeInfo.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtShapeInfo.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtShapeInfo.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textfeld
+        Me.txtShapeInfo.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtShapeInfo.Value = ""
         Me.txtShapeInfo.ValueMember = ""
         '
@@ -818,12 +818,12 @@ Partial Class frmEditOrt
         Me.txtBemerkung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBemerkung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBemerkung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtBemerkung.ButtonImageUser = Nothing
         Me.txtBemerkung.ButtonTabStop = False
         Me.txtBemerkung.ButtonToolTip = ""
         Me.txtBemerkung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Uneindeutig
+        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
         Me.tlpGrundDaten.SetColumnSpan(Me.txtBemerkung, 2)
         Me.txtBemerkung.ContextMenuInt = Nothing
         Me.txtBemerkung.DisplayMember = ""
@@ -873,7 +873,7 @@ Partial Class frmEditOrt
         Me.txtBemerkung.TextColor = System.Drawing.Color.Black
         Me.txtBemerkung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBemerkung.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textfeld
+        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBemerkung.Value = ""
         Me.txtBemerkung.ValueMember = ""
         '
@@ -889,7 +889,7 @@ Partial Class frmEditOrt
         Me.tlpGrundDaten.SetColumnSpan(Me.txtQualitaet, 2)
         Me.txtQualitaet.DataFilter = ""
         Me.txtQualitaet.DataTable = Nothing
-        Me.txtQualitaet.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Standard
+        Me.txtQualitaet.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtQualitaet.DisplayMember = ""
         Me.txtQualitaet.ExcludeSearchColumns = CType(resources.GetObject("txtQualitaet.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtQualitaet.InfoText = ""

@@ -229,7 +229,7 @@ Partial Public Class frmEditOrt
         ' drop-down, so a change to it must be made in both blocks.
         Select Case _App.Version.AppEdition
 
-            Case clsEnums.eAppEdition.Demo
+            Case BaseClasses.clsEnums.eAppEdition.Testversion
 
                 _ButtonSpecRoute.Visible = False
 
@@ -277,7 +277,7 @@ Partial Public Class frmEditOrt
         ' Daten button.
         Select Case _App.Version.AppEdition
 
-            Case clsEnums.eAppEdition.Demo
+            Case BaseClasses.clsEnums.eAppEdition.Testversion
 
                 _ButtonSpecRoute.Visible = False
 

@@ -18,7 +18,7 @@ Partial Public Class frmEditOrt
 		Me.txtQualitaet.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
 		Me.txtQualitaet.TextReadOnlyColor = System.Drawing.Color.Black
 		Me.txtQualitaet.Ticks = CType(0, Long)
-		Me.txtQualitaet.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.SimpleList
+		Me.txtQualitaet.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
 		Me.txtQualitaet.Value = ""
 		Me.txtQualitaet.ValueMember = ""
 		Me.txtQualitaet.VisibleColumns = CType(resources.GetObject("txtQualitaet.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -36,7 +36,7 @@ Partial Public Class frmEditOrt
 		Me.tlpGrundDaten.SetColumnSpan(Me.txtBiotop, 2)
 		Me.txtBiotop.DataFilter = ""
 		Me.txtBiotop.DataTable = Nothing
-		Me.txtBiotop.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Search
+		Me.txtBiotop.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
 		Me.txtBiotop.DisplayMember = ""
 		Me.txtBiotop.ExcludeSearchColumns = CType(resources.GetObject("txtBiotop.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
 		Me.txtBiotop.InfoText = ""
@@ -83,7 +83,7 @@ Partial Public Class frmEditOrt
 		Me.txtBiotop.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
 		Me.txtBiotop.TextReadOnlyColor = System.Drawing.Color.Black
 		Me.txtBiotop.Ticks = CType(0, Long)
-		Me.txtBiotop.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.SimpleList
+		Me.txtBiotop.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
 		Me.txtBiotop.Value = ""
 		Me.txtBiotop.ValueMember = ""
 		Me.txtBiotop.VisibleColumns = CType(resources.GetObject("txtBiotop.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -100,7 +100,7 @@ Partial Public Class frmEditOrt
 		Me.txtRegion.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
 		Me.txtRegion.DataFilter = ""
 		Me.txtRegion.DataTable = Nothing
-		Me.txtRegion.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Search
+		Me.txtRegion.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
 		Me.txtRegion.DisplayMember = ""
 		Me.txtRegion.ExcludeSearchColumns = CType(resources.GetObject("txtRegion.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
 		Me.txtRegion.InfoText = ""
@@ -147,7 +147,7 @@ Partial Public Class frmEditOrt
 		Me.txtRegion.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
 		Me.txtRegion.TextReadOnlyColor = System.Drawing.Color.Black
 		Me.txtRegion.Ticks = CType(0, Long)
-		Me.txtRegion.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.SimpleList
+		Me.txtRegion.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
 		Me.txtRegion.Value = ""
 		Me.txtRegion.ValueMember = ""
 		Me.txtRegion.VisibleColumns = CType(resources.GetObject("txtRegion.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -165,7 +165,7 @@ Partial Public Class frmEditOrt
 		Me.tlpGrundDaten.SetColumnSpan(Me.txtToleranz, 2)
 		Me.txtToleranz.DataFilter = ""
 		Me.txtToleranz.DataTable = Nothing
-		Me.txtToleranz.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Search
+		Me.txtToleranz.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
 		Me.txtToleranz.DisplayMember = ""
 		Me.txtToleranz.ExcludeSearchColumns = CType(resources.GetObject("txtToleranz.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
 		Me.txtToleranz.InfoText = ""
@@ -212,7 +212,7 @@ Partial Public Class frmEditOrt
 		Me.txtToleranz.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
 		Me.txtToleranz.TextReadOnlyColor = System.Drawing.Color.Black
 		Me.txtToleranz.Ticks = CType(0, Long)
-		Me.txtToleranz.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.CustomSearchList
+		Me.txtToleranz.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
 		Me.txtToleranz.Value = ""
 		Me.txtToleranz.ValueMember = ""
 		Me.txtToleranz.VisibleColumns = CType(resources.GetObject("txtToleranz.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -228,12 +228,12 @@ Partial Public Class frmEditOrt
 		Me.txtNummer.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
 		Me.txtNummer.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
 		Me.txtNummer.BackGroundColor = System.Drawing.Color.Empty
-		Me.txtNummer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+		Me.txtNummer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
 		Me.txtNummer.ButtonImageUser = Nothing
 		Me.txtNummer.ButtonTabStop = False
 		Me.txtNummer.ButtonToolTip = ""
 		Me.txtNummer.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-		Me.txtNummer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ChecklistdialogOnPopupMenüButtonClick
+		Me.txtNummer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
 		Me.tlpGrundDaten.SetColumnSpan(Me.txtNummer, 2)
 		Me.txtNummer.ContextMenuInt = Nothing
 		Me.txtNummer.DisplayMember = ""
@@ -282,7 +282,7 @@ Partial Public Class frmEditOrt
 		Me.txtNummer.TextColor = System.Drawing.Color.Black
 		Me.txtNummer.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
 		Me.txtNummer.TextReadOnlyColor = System.Drawing.Color.Black
-		Me.txtNummer.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+		Me.txtNummer.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
 		Me.txtNummer.Value = ""
 		Me.txtNummer.ValueMember = ""
 		'
@@ -296,12 +296,12 @@ Partial Public Class frmEditOrt
 		Me.txtSynonyme.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
 		Me.txtSynonyme.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
 		Me.txtSynonyme.BackGroundColor = System.Drawing.Color.Empty
-		Me.txtSynonyme.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+		Me.txtSynonyme.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
 		Me.txtSynonyme.ButtonImageUser = Nothing
 		Me.txtSynonyme.ButtonTabStop = False
 		Me.txtSynonyme.ButtonToolTip = ""
 		Me.txtSynonyme.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-		Me.txtSynonyme.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ChecklistdialogOnPopupMenüButtonClick
+		Me.txtSynonyme.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
 		Me.tlpGrundDaten.SetColumnSpan(Me.txtSynonyme, 2)
 		Me.txtSynonyme.ContextMenuInt = Nothing
 		Me.txtSynonyme.DisplayMember = ""
@@ -350,7 +350,7 @@ Partial Public Class frmEditOrt
 		Me.txtSynonyme.TextColor = System.Drawing.Color.Black
 		Me.txtSynonyme.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
 		Me.txtSynonyme.TextReadOnlyColor = System.Drawing.Color.Black
-		Me.txtSynonyme.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+		Me.txtSynonyme.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
 		Me.txtSynonyme.Value = ""
 		Me.txtSynonyme.ValueMember = ""
 		'
@@ -364,12 +364,12 @@ Partial Public Class frmEditOrt
 		Me.txtX.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
 		Me.txtX.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
 		Me.txtX.BackGroundColor = System.Drawing.Color.Empty
-		Me.txtX.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+		Me.txtX.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
 		Me.txtX.ButtonImageUser = Nothing
 		Me.txtX.ButtonTabStop = False
 		Me.txtX.ButtonToolTip = ""
 		Me.txtX.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-		Me.txtX.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ChecklistdialogOnPopupMenüButtonClick
+		Me.txtX.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
 		Me.txtX.ContextMenuInt = Nothing
 		Me.txtX.DisplayMember = ""
 		Me.txtX.DisplayText = ""
@@ -417,7 +417,7 @@ Partial Public Class frmEditOrt
 		Me.txtX.TextColor = System.Drawing.Color.Black
 		Me.txtX.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
 		Me.txtX.TextReadOnlyColor = System.Drawing.Color.Black
-		Me.txtX.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+		Me.txtX.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
 		Me.txtX.Value = ""
 		Me.txtX.ValueMember = ""
 		'
@@ -431,12 +431,12 @@ Partial Public Class frmEditOrt
 		Me.txtLAEA.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
 		Me.txtLAEA.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
 		Me.txtLAEA.BackGroundColor = System.Drawing.Color.Empty
-		Me.txtLAEA.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+		Me.txtLAEA.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
 		Me.txtLAEA.ButtonImageUser = Nothing
 		Me.txtLAEA.ButtonTabStop = False
 		Me.txtLAEA.ButtonToolTip = ""
 		Me.txtLAEA.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-		Me.txtLAEA.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ChecklistdialogOnPopupMenüButtonClick
+		Me.txtLAEA.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
 		Me.tlpGrundDaten.SetColumnSpan(Me.txtLAEA, 2)
 		Me.txtLAEA.ContextMenuInt = Nothing
 		Me.txtLAEA.DisplayMember = ""
@@ -485,7 +485,7 @@ Partial Public Class frmEditOrt
 		Me.txtLAEA.TextColor = System.Drawing.Color.Black
 		Me.txtLAEA.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
 		Me.txtLAEA.TextReadOnlyColor = System.Drawing.Color.Black
-		Me.txtLAEA.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+		Me.txtLAEA.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
 		Me.txtLAEA.Value = ""
 		Me.txtLAEA.ValueMember = ""
 		'
@@ -499,12 +499,12 @@ Partial Public Class frmEditOrt
 		Me.txtOrtsbezeichnung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
 		Me.txtOrtsbezeichnung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
 		Me.txtOrtsbezeichnung.BackGroundColor = System.Drawing.Color.Empty
-		Me.txtOrtsbezeichnung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+		Me.txtOrtsbezeichnung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
 		Me.txtOrtsbezeichnung.ButtonImageUser = Nothing
 		Me.txtOrtsbezeichnung.ButtonTabStop = False
 		Me.txtOrtsbezeichnung.ButtonToolTip = ""
 		Me.txtOrtsbezeichnung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-		Me.txtOrtsbezeichnung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ChecklistdialogOnPopupMenüButtonClick
+		Me.txtOrtsbezeichnung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
 		Me.tlpGrundDaten.SetColumnSpan(Me.txtOrtsbezeichnung, 2)
 		Me.txtOrtsbezeichnung.ContextMenuInt = Nothing
 		Me.txtOrtsbezeichnung.DisplayMember = ""
@@ -553,7 +553,7 @@ Partial Public Class frmEditOrt
 		Me.txtOrtsbezeichnung.TextColor = System.Drawing.Color.Black
 		Me.txtOrtsbezeichnung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
 		Me.txtOrtsbezeichnung.TextReadOnlyColor = System.Drawing.Color.Black
-		Me.txtOrtsbezeichnung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+		Me.txtOrtsbezeichnung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
 		Me.txtOrtsbezeichnung.Value = ""
 		Me.txtOrtsbezeichnung.ValueMember = ""
 		'
@@ -567,12 +567,12 @@ Partial Public Class frmEditOrt
 		Me.txtHoehe.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
 		Me.txtHoehe.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
 		Me.txtHoehe.BackGroundColor = System.Drawing.Color.Empty
-		Me.txtHoehe.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+		Me.txtHoehe.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
 		Me.txtHoehe.ButtonImageUser = Nothing
 		Me.txtHoehe.ButtonTabStop = False
 		Me.txtHoehe.ButtonToolTip = "Höhe neu berechnen"
 		Me.txtHoehe.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-		Me.txtHoehe.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ChecklistdialogOnPopupMenüButtonClick
+		Me.txtHoehe.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
 		Me.tlpGrundDaten.SetColumnSpan(Me.txtHoehe, 2)
 		Me.txtHoehe.ContextMenuInt = Nothing
 		Me.txtHoehe.DisplayMember = ""
@@ -622,7 +622,7 @@ Partial Public Class frmEditOrt
 		Me.txtHoehe.TextColor = System.Drawing.Color.Black
 		Me.txtHoehe.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
 		Me.txtHoehe.TextReadOnlyColor = System.Drawing.Color.Black
-		Me.txtHoehe.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+		Me.txtHoehe.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
 		Me.txtHoehe.Value = ""
 		Me.txtHoehe.ValueMember = ""
 		'
@@ -636,12 +636,12 @@ Partial Public Class frmEditOrt
 		Me.txtY.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
 		Me.txtY.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
 		Me.txtY.BackGroundColor = System.Drawing.Color.Empty
-		Me.txtY.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+		Me.txtY.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
 		Me.txtY.ButtonImageUser = Nothing
 		Me.txtY.ButtonTabStop = False
 		Me.txtY.ButtonToolTip = ""
 		Me.txtY.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-		Me.txtY.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ChecklistdialogOnPopupMenüButtonClick
+		Me.txtY.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
 		Me.txtY.ContextMenuInt = Nothing
 		Me.txtY.DisplayMember = ""
 		Me.txtY.DisplayText = ""
@@ -689,7 +689,7 @@ Partial Public Class frmEditOrt
 		Me.txtY.TextColor = System.Drawing.Color.Black
 		Me.txtY.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
 		Me.txtY.TextReadOnlyColor = System.Drawing.Color.Black
-		Me.txtY.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+		Me.txtY.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
 		Me.txtY.Value = ""
 		Me.txtY.ValueMember = ""
 		'
@@ -703,12 +703,12 @@ Partial Public Class frmEditOrt
 		Me.txtMTB.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
 		Me.txtMTB.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
 		Me.txtMTB.BackGroundColor = System.Drawing.Color.Empty
-		Me.txtMTB.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+		Me.txtMTB.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
 		Me.txtMTB.ButtonImageUser = Nothing
 		Me.txtMTB.ButtonTabStop = False
 		Me.txtMTB.ButtonToolTip = ""
 		Me.txtMTB.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-		Me.txtMTB.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ChecklistdialogOnPopupMenüButtonClick
+		Me.txtMTB.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
 		Me.tlpGrundDaten.SetColumnSpan(Me.txtMTB, 2)
 		Me.txtMTB.ContextMenuInt = Nothing
 		Me.txtMTB.DisplayMember = ""
@@ -757,7 +757,7 @@ Partial Public Class frmEditOrt
 		Me.txtMTB.TextColor = System.Drawing.Color.Black
 		Me.txtMTB.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
 		Me.txtMTB.TextReadOnlyColor = System.Drawing.Color.Black
-		Me.txtMTB.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+		Me.txtMTB.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
 		Me.txtMTB.Value = ""
 		Me.txtMTB.ValueMember = ""
 		'
@@ -878,7 +878,7 @@ Partial Public Class frmEditOrt
 		Me.txtVerteilungDerArt.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
 		Me.txtVerteilungDerArt.DataFilter = ""
 		Me.txtVerteilungDerArt.DataTable = Nothing
-		Me.txtVerteilungDerArt.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Search
+		Me.txtVerteilungDerArt.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
 		Me.txtVerteilungDerArt.DisplayMember = ""
 		Me.txtVerteilungDerArt.ExcludeSearchColumns = CType(resources.GetObject("txtVerteilungDerArt.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
 		Me.txtVerteilungDerArt.InfoText = ""
@@ -925,7 +925,7 @@ Partial Public Class frmEditOrt
 		Me.txtVerteilungDerArt.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
 		Me.txtVerteilungDerArt.TextReadOnlyColor = System.Drawing.Color.Black
 		Me.txtVerteilungDerArt.Ticks = CType(0, Long)
-		Me.txtVerteilungDerArt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.CustomSearchList
+		Me.txtVerteilungDerArt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
 		Me.txtVerteilungDerArt.Value = ""
 		Me.txtVerteilungDerArt.ValueMember = ""
 		Me.txtVerteilungDerArt.VisibleColumns = CType(resources.GetObject("txtVerteilungDerArt.VisibleColumns"), System.Collections.Generic.List(Of String))

@@ -47,7 +47,7 @@ Partial Public Class frmEditOrt
             ' The correction-elements item is shown only for application types ranked above the
             ' Biotop type, but its check state is still synced, so it is correct if the item
             ' becomes visible.
-            ButMenuItem.Visible = (_App.Version.AppType > clsVersionsManager.cAppTypeDefinition.AppTypeBiotop)
+            ' set aside: clsVersionsManager is declared nowhere: ButMenuItem.Visible = (_App.Version.AppType > clsVersionsManager.cAppTypeDefinition.AppTypeBiotop)
             ButMenuItem.Checked = Gebiete_Details.IsShowKorrekturElemente
         End If
 

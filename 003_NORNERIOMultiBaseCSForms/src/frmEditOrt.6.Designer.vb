@@ -13,7 +13,7 @@ Partial Class frmEditOrt
         Me.txtBeeintraechtigung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtBeeintraechtigung.DataFilter = ""
         Me.txtBeeintraechtigung.DataTable = Nothing
-        Me.txtBeeintraechtigung.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.FromDatabase_KeyValue
+        Me.txtBeeintraechtigung.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtBeeintraechtigung.DisplayMember = ""
         Me.txtBeeintraechtigung.ExcludeSearchColumns = CType(resources.GetObject("txtBeeintraechtigung.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtBeeintraechtigung.InfoText = ""
@@ -60,7 +60,7 @@ Partial Class frmEditOrt
         Me.txtBeeintraechtigung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBeeintraechtigung.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtBeeintraechtigung.Ticks = CType(0, Long)
-        Me.txtBeeintraechtigung.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.List
+        Me.txtBeeintraechtigung.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtBeeintraechtigung.Value = ""
         Me.txtBeeintraechtigung.ValueMember = ""
         Me.txtBeeintraechtigung.VisibleColumns = CType(resources.GetObject("txtBeeintraechtigung.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -75,12 +75,12 @@ Partial Class frmEditOrt
         Me.txtGefaehrdungSonstige.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtGefaehrdungSonstige.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtGefaehrdungSonstige.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtGefaehrdungSonstige.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtGefaehrdungSonstige.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtGefaehrdungSonstige.ButtonImageUser = Nothing
         Me.txtGefaehrdungSonstige.ButtonTabStop = False
         Me.txtGefaehrdungSonstige.ButtonToolTip = ""
         Me.txtGefaehrdungSonstige.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtGefaehrdungSonstige.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Edit
+        Me.txtGefaehrdungSonstige.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtGefaehrdungSonstige.ContextMenuInt = Nothing
         Me.txtGefaehrdungSonstige.DisplayMember = ""
         Me.txtGefaehrdungSonstige.DisplayText = ""
@@ -128,7 +128,7 @@ Partial Class frmEditOrt
         Me.txtGefaehrdungSonstige.TextColor = System.Drawing.Color.Black
         Me.txtGefaehrdungSonstige.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtGefaehrdungSonstige.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtGefaehrdungSonstige.Type = NORNERIO.Standard.Controls.Eingabe.eType.vbString
+        Me.txtGefaehrdungSonstige.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtGefaehrdungSonstige.Value = ""
         Me.txtGefaehrdungSonstige.ValueMember = ""
         '
@@ -141,12 +141,12 @@ Partial Class frmEditOrt
         Me.txtLagebeschreibung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtLagebeschreibung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtLagebeschreibung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtLagebeschreibung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtLagebeschreibung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtLagebeschreibung.ButtonImageUser = Nothing
         Me.txtLagebeschreibung.ButtonTabStop = False
         Me.txtLagebeschreibung.ButtonToolTip = ""
         Me.txtLagebeschreibung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtLagebeschreibung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Edit
+        Me.txtLagebeschreibung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtLagebeschreibung.ContextMenuInt = Nothing
         Me.txtLagebeschreibung.DisplayMember = ""
         Me.txtLagebeschreibung.DisplayText = ""
@@ -194,7 +194,7 @@ Partial Class frmEditOrt
         Me.txtLagebeschreibung.TextColor = System.Drawing.Color.Black
         Me.txtLagebeschreibung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtLagebeschreibung.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtLagebeschreibung.Type = NORNERIO.Standard.Controls.Eingabe.eType.vbString
+        Me.txtLagebeschreibung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtLagebeschreibung.Value = ""
         Me.txtLagebeschreibung.ValueMember = ""
         '
@@ -234,12 +234,12 @@ Partial Class frmEditOrt
         Me.txtAusgangsgestein.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAusgangsgestein.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAusgangsgestein.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAusgangsgestein.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtAusgangsgestein.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAusgangsgestein.ButtonImageUser = Nothing
         Me.txtAusgangsgestein.ButtonTabStop = False
         Me.txtAusgangsgestein.ButtonToolTip = ""
         Me.txtAusgangsgestein.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAusgangsgestein.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Edit
+        Me.txtAusgangsgestein.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAusgangsgestein.ContextMenuInt = Nothing
         Me.txtAusgangsgestein.DisplayMember = ""
         Me.txtAusgangsgestein.DisplayText = ""
@@ -287,7 +287,7 @@ Partial Class frmEditOrt
         Me.txtAusgangsgestein.TextColor = System.Drawing.Color.Black
         Me.txtAusgangsgestein.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAusgangsgestein.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAusgangsgestein.Type = NORNERIO.Standard.Controls.Eingabe.eType.vbString
+        Me.txtAusgangsgestein.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAusgangsgestein.Value = ""
         Me.txtAusgangsgestein.ValueMember = ""
         '
@@ -300,12 +300,12 @@ Partial Class frmEditOrt
         Me.txtInklination.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtInklination.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtInklination.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtInklination.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtInklination.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtInklination.ButtonImageUser = Nothing
         Me.txtInklination.ButtonTabStop = False
         Me.txtInklination.ButtonToolTip = ""
         Me.txtInklination.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtInklination.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Edit
+        Me.txtInklination.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtInklination.ContextMenuInt = Nothing
         Me.txtInklination.DisplayMember = ""
         Me.txtInklination.DisplayText = ""
@@ -353,7 +353,7 @@ Partial Class frmEditOrt
         Me.txtInklination.TextColor = System.Drawing.Color.Black
         Me.txtInklination.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtInklination.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtInklination.Type = NORNERIO.Standard.Controls.Eingabe.eType.vbString
+        Me.txtInklination.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtInklination.Value = ""
         Me.txtInklination.ValueMember = ""
         '
@@ -366,12 +366,12 @@ Partial Class frmEditOrt
         Me.txtNutzungBemerkung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtNutzungBemerkung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtNutzungBemerkung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtNutzungBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtNutzungBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtNutzungBemerkung.ButtonImageUser = Nothing
         Me.txtNutzungBemerkung.ButtonTabStop = False
         Me.txtNutzungBemerkung.ButtonToolTip = ""
         Me.txtNutzungBemerkung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtNutzungBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Edit
+        Me.txtNutzungBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtNutzungBemerkung.ContextMenuInt = Nothing
         Me.txtNutzungBemerkung.DisplayMember = ""
         Me.txtNutzungBemerkung.DisplayText = ""
@@ -419,7 +419,7 @@ Partial Class frmEditOrt
         Me.txtNutzungBemerkung.TextColor = System.Drawing.Color.Black
         Me.txtNutzungBemerkung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtNutzungBemerkung.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtNutzungBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.vbString
+        Me.txtNutzungBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtNutzungBemerkung.Value = ""
         Me.txtNutzungBemerkung.ValueMember = ""
         '
@@ -433,7 +433,7 @@ Partial Class frmEditOrt
         Me.txtNutzung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtNutzung.DataFilter = ""
         Me.txtNutzung.DataTable = Nothing
-        Me.txtNutzung.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.FromDatabase_KeyValue
+        Me.txtNutzung.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtNutzung.DisplayMember = ""
         Me.txtNutzung.ExcludeSearchColumns = CType(resources.GetObject("txtNutzung.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtNutzung.InfoText = ""
@@ -480,7 +480,7 @@ Partial Class frmEditOrt
         Me.txtNutzung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtNutzung.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtNutzung.Ticks = CType(0, Long)
-        Me.txtNutzung.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.List
+        Me.txtNutzung.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtNutzung.Value = ""
         Me.txtNutzung.ValueMember = ""
         Me.txtNutzung.VisibleColumns = CType(resources.GetObject("txtNutzung.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -495,12 +495,12 @@ Partial Class frmEditOrt
         Me.txtPflanzengesellschaftSonstige.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtPflanzengesellschaftSonstige.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtPflanzengesellschaftSonstige.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtPflanzengesellschaftSonstige.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtPflanzengesellschaftSonstige.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtPflanzengesellschaftSonstige.ButtonImageUser = Nothing
         Me.txtPflanzengesellschaftSonstige.ButtonTabStop = False
         Me.txtPflanzengesellschaftSonstige.ButtonToolTip = ""
         Me.txtPflanzengesellschaftSonstige.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtPflanzengesellschaftSonstige.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Edit
+        Me.txtPflanzengesellschaftSonstige.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtPflanzengesellschaftSonstige.ContextMenuInt = Nothing
         Me.txtPflanzengesellschaftSonstige.DisplayMember = ""
         Me.txtPflanzengesellschaftSonstige.DisplayText = ""
@@ -548,7 +548,7 @@ Partial Class frmEditOrt
         Me.txtPflanzengesellschaftSonstige.TextColor = System.Drawing.Color.Black
         Me.txtPflanzengesellschaftSonstige.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtPflanzengesellschaftSonstige.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtPflanzengesellschaftSonstige.Type = NORNERIO.Standard.Controls.Eingabe.eType.vbString
+        Me.txtPflanzengesellschaftSonstige.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtPflanzengesellschaftSonstige.Value = ""
         Me.txtPflanzengesellschaftSonstige.ValueMember = ""
         '
@@ -561,12 +561,12 @@ Partial Class frmEditOrt
         Me.txtDatum.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtDatum.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtDatum.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtDatum.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtDatum.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtDatum.ButtonImageUser = Nothing
         Me.txtDatum.ButtonTabStop = False
         Me.txtDatum.ButtonToolTip = "Datum auswählen..."
         Me.txtDatum.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtDatum.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Edit
+        Me.txtDatum.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtDatum.ContextMenuInt = Nothing
         Me.txtDatum.DisplayMember = ""
         Me.txtDatum.DisplayText = ""
@@ -614,7 +614,7 @@ Partial Class frmEditOrt
         Me.txtDatum.TextColor = System.Drawing.Color.Black
         Me.txtDatum.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtDatum.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtDatum.Type = NORNERIO.Standard.Controls.Eingabe.eType.vbString
+        Me.txtDatum.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtDatum.Value = ""
         Me.txtDatum.ValueMember = ""
         '
@@ -627,12 +627,12 @@ Partial Class frmEditOrt
         Me.txtArt.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtArt.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtArt.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtArt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtArt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtArt.ButtonImageUser = Nothing
         Me.txtArt.ButtonTabStop = False
         Me.txtArt.ButtonToolTip = "Art auswählen..."
         Me.txtArt.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtArt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Edit
+        Me.txtArt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtArt.ContextMenuInt = Nothing
         Me.txtArt.DisplayMember = ""
         Me.txtArt.DisplayText = ""
@@ -680,7 +680,7 @@ Partial Class frmEditOrt
         Me.txtArt.TextColor = System.Drawing.Color.Black
         Me.txtArt.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtArt.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtArt.Type = NORNERIO.Standard.Controls.Eingabe.eType.vbString
+        Me.txtArt.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtArt.Value = ""
         Me.txtArt.ValueMember = ""
         '
@@ -693,12 +693,12 @@ Partial Class frmEditOrt
         Me.txtHerkunftsbezeichnung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtHerkunftsbezeichnung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtHerkunftsbezeichnung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtHerkunftsbezeichnung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtHerkunftsbezeichnung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtHerkunftsbezeichnung.ButtonImageUser = Nothing
         Me.txtHerkunftsbezeichnung.ButtonTabStop = False
         Me.txtHerkunftsbezeichnung.ButtonToolTip = "Herkunftsbezeichnung suchen..."
         Me.txtHerkunftsbezeichnung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtHerkunftsbezeichnung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Edit
+        Me.txtHerkunftsbezeichnung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtHerkunftsbezeichnung.ContextMenuInt = Nothing
         Me.txtHerkunftsbezeichnung.DisplayMember = ""
         Me.txtHerkunftsbezeichnung.DisplayText = ""
@@ -746,7 +746,7 @@ Partial Class frmEditOrt
         Me.txtHerkunftsbezeichnung.TextColor = System.Drawing.Color.Black
         Me.txtHerkunftsbezeichnung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtHerkunftsbezeichnung.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtHerkunftsbezeichnung.Type = NORNERIO.Standard.Controls.Eingabe.eType.vbString
+        Me.txtHerkunftsbezeichnung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtHerkunftsbezeichnung.Value = ""
         Me.txtHerkunftsbezeichnung.ValueMember = ""
         '
@@ -777,7 +777,7 @@ Partial Class frmEditOrt
         Me.txtBearbeiter.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtBearbeiter.DataFilter = ""
         Me.txtBearbeiter.DataTable = Nothing
-        Me.txtBearbeiter.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.FromDatabase_KeyValue
+        Me.txtBearbeiter.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtBearbeiter.DisplayMember = ""
         Me.txtBearbeiter.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtBearbeiter.ExcludeSearchColumns = CType(resources.GetObject("txtBearbeiter.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -825,7 +825,7 @@ Partial Class frmEditOrt
         Me.txtBearbeiter.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBearbeiter.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtBearbeiter.Ticks = CType(0, Long)
-        Me.txtBearbeiter.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.List
+        Me.txtBearbeiter.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtBearbeiter.Value = ""
         Me.txtBearbeiter.ValueMember = ""
         Me.txtBearbeiter.VisibleColumns = CType(resources.GetObject("txtBearbeiter.VisibleColumns"), System.Collections.Generic.List(Of String))

@@ -8,20 +8,8 @@ Partial Public Class frmEditOrt
     ' MENÜ FELDER
 
     ''' <summary>
-    ''' These menus are not created in this method. They must already exist when CreateContextMenu
-    ''' is called.
-    ''' </summary>
-    Private Property _ContextMenu_Datum_Ab As ContextMenuStrip
-    Private Property _ContextMenu_Datum_Bis As ContextMenuStrip
-    Private Property _ContextMenu_Datum_Habitat As ContextMenuStrip
-    Private Property _ContextMenu_Datum_Ersatzzeitpunkt As ContextMenuStrip
-    Private Property _ContextMenu_Datum_Verlustzeitpunkt As ContextMenuStrip
-    Private Property _ContextMenu_Art_Habitat As ContextMenuStrip
-
-    ''' <summary>
-    ''' Builds the six context menus and attaches them to their input fields. Every _ContextMenu_*
-    ''' property and _App must be set before this runs. A With block on a property that is Nothing
-    ''' throws a NullReferenceException at .Items.Clear().
+    ''' Builds the six context menus and attaches them to their input fields. The _ContextMenu_* fields
+    ''' are created with the form; _App must be set before this runs.
     ''' </summary>
     Private Sub CreateContextMenu()
         ' Kontextmenü erstellen

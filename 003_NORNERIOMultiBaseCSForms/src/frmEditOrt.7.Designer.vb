@@ -81,7 +81,7 @@ Partial Class frmEditOrt
         Me.txtExposition.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtExposition.DataFilter = ""
         Me.txtExposition.DataTable = Nothing
-        Me.txtExposition.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DataTable
+        Me.txtExposition.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtExposition.DisplayMember = ""
         Me.txtExposition.ExcludeSearchColumns = CType(resources.GetObject("txtExposition.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtExposition.InfoText = ""
@@ -128,7 +128,7 @@ Partial Class frmEditOrt
         Me.txtExposition.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtExposition.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtExposition.Ticks = CType(0, Long)
-        Me.txtExposition.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DataTable
+        Me.txtExposition.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtExposition.Value = ""
         Me.txtExposition.ValueMember = ""
         Me.txtExposition.VisibleColumns = CType(resources.GetObject("txtExposition.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -144,7 +144,7 @@ Partial Class frmEditOrt
         Me.txtNutzungIntensitaet.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtNutzungIntensitaet.DataFilter = ""
         Me.txtNutzungIntensitaet.DataTable = Nothing
-        Me.txtNutzungIntensitaet.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DataTable
+        Me.txtNutzungIntensitaet.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtNutzungIntensitaet.DisplayMember = ""
         Me.txtNutzungIntensitaet.ExcludeSearchColumns = CType(resources.GetObject("txtNutzungIntensitaet.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtNutzungIntensitaet.InfoText = ""
@@ -191,7 +191,7 @@ Partial Class frmEditOrt
         Me.txtNutzungIntensitaet.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtNutzungIntensitaet.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtNutzungIntensitaet.Ticks = CType(0, Long)
-        Me.txtNutzungIntensitaet.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DataTable
+        Me.txtNutzungIntensitaet.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtNutzungIntensitaet.Value = ""
         Me.txtNutzungIntensitaet.ValueMember = ""
         Me.txtNutzungIntensitaet.VisibleColumns = CType(resources.GetObject("txtNutzungIntensitaet.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -207,7 +207,7 @@ Partial Class frmEditOrt
         Me.txtLichtverhaeltnisse.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtLichtverhaeltnisse.DataFilter = ""
         Me.txtLichtverhaeltnisse.DataTable = Nothing
-        Me.txtLichtverhaeltnisse.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DataTable
+        Me.txtLichtverhaeltnisse.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtLichtverhaeltnisse.DisplayMember = ""
         Me.txtLichtverhaeltnisse.ExcludeSearchColumns = CType(resources.GetObject("txtLichtverhaeltnisse.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtLichtverhaeltnisse.InfoText = ""
@@ -254,7 +254,7 @@ Partial Class frmEditOrt
         Me.txtLichtverhaeltnisse.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtLichtverhaeltnisse.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtLichtverhaeltnisse.Ticks = CType(0, Long)
-        Me.txtLichtverhaeltnisse.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DataTable
+        Me.txtLichtverhaeltnisse.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtLichtverhaeltnisse.Value = ""
         Me.txtLichtverhaeltnisse.ValueMember = ""
         Me.txtLichtverhaeltnisse.VisibleColumns = CType(resources.GetObject("txtLichtverhaeltnisse.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -270,7 +270,7 @@ Partial Class frmEditOrt
         Me.txtPflanzengesellschaft.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtPflanzengesellschaft.DataFilter = ""
         Me.txtPflanzengesellschaft.DataTable = Nothing
-        Me.txtPflanzengesellschaft.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DataTable
+        Me.txtPflanzengesellschaft.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtPflanzengesellschaft.DisplayMember = ""
         Me.txtPflanzengesellschaft.ExcludeSearchColumns = CType(resources.GetObject("txtPflanzengesellschaft.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtPflanzengesellschaft.InfoText = ""
@@ -317,7 +317,7 @@ Partial Class frmEditOrt
         Me.txtPflanzengesellschaft.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtPflanzengesellschaft.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtPflanzengesellschaft.Ticks = CType(0, Long)
-        Me.txtPflanzengesellschaft.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DataTable
+        Me.txtPflanzengesellschaft.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtPflanzengesellschaft.Value = ""
         Me.txtPflanzengesellschaft.ValueMember = ""
         Me.txtPflanzengesellschaft.VisibleColumns = CType(resources.GetObject("txtPflanzengesellschaft.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -333,7 +333,7 @@ Partial Class frmEditOrt
         Me.txtWasserhaushalt.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtWasserhaushalt.DataFilter = ""
         Me.txtWasserhaushalt.DataTable = Nothing
-        Me.txtWasserhaushalt.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DataTable
+        Me.txtWasserhaushalt.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtWasserhaushalt.DisplayMember = ""
         Me.txtWasserhaushalt.ExcludeSearchColumns = CType(resources.GetObject("txtWasserhaushalt.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtWasserhaushalt.InfoText = ""
@@ -380,7 +380,7 @@ Partial Class frmEditOrt
         Me.txtWasserhaushalt.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtWasserhaushalt.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtWasserhaushalt.Ticks = CType(0, Long)
-        Me.txtWasserhaushalt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DataTable
+        Me.txtWasserhaushalt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtWasserhaushalt.Value = ""
         Me.txtWasserhaushalt.ValueMember = ""
         Me.txtWasserhaushalt.VisibleColumns = CType(resources.GetObject("txtWasserhaushalt.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -473,7 +473,7 @@ Partial Class frmEditOrt
         '
         Me.Gebiete_Journal.Application = Nothing
         Me.Gebiete_Journal.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.Gebiete_Journal.ID_JournalTyp = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eOrtJournalType.Unterlagen_Behoerden
+        Me.Gebiete_Journal.ID_JournalTyp = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eOrtJournalType.Gefaehrung
         Me.Gebiete_Journal.IsToolbarVisible = False
         Me.Gebiete_Journal.Location = New System.Drawing.Point(0, 0)
         Me.Gebiete_Journal.Name = "Gebiete_Journal"

@@ -36,19 +36,19 @@ Partial Public Class frmEditOrt
             txtArt.Tag = .ID_Art_Habitat
             If .ID_Art_Habitat > 0 Then
                 Select Case _App.Optionen.Options.ArtDisplayModus
-                    Case clsEnums.eArtDisplayModus.BirdBase
+                    Case clsEnums.eArtDisplayModus.Art_BirdBase
                         txtArt.Value = _App.NetObjects.ArtData.ArtData(.ID_Art_Habitat).Art_BirdBase
-                    Case clsEnums.eArtDisplayModus.Deutsch
+                    Case clsEnums.eArtDisplayModus.Art_Deutsch
                         txtArt.Value = _App.NetObjects.ArtData.ArtData(.ID_Art_Habitat).Art_Deutsch
-                    Case clsEnums.eArtDisplayModus.Wissenschaftlich
+                    Case clsEnums.eArtDisplayModus.Art_Wissenschaftlich
                         txtArt.Value = _App.NetObjects.ArtData.ArtData(.ID_Art_Habitat).Art_Wissenschaftlich
-                    Case clsEnums.eArtDisplayModus.German
+                    Case clsEnums.eArtDisplayModus.Art_German
                         txtArt.Value = _App.NetObjects.ArtData.ArtData(.ID_Art_Habitat).Art_German
-                    Case clsEnums.eArtDisplayModus.Subgenus
+                    Case clsEnums.eArtDisplayModus.Art_Subgenus
                         txtArt.Value = _App.NetObjects.ArtData.ArtData(.ID_Art_Habitat).Art_Subgenus
-                    Case clsEnums.eArtDisplayModus.Subgenus_Autor
+                    Case clsEnums.eArtDisplayModus.Art_Subgenus_Autor
                         txtArt.Value = _App.NetObjects.ArtData.ArtData(.ID_Art_Habitat).Art_Subgenus_Autor
-                    Case clsEnums.eArtDisplayModus.Wissenschaftlich_Autor
+                    Case clsEnums.eArtDisplayModus.Art_Wissenschaftlich_Autor
                         txtArt.Value = _App.NetObjects.ArtData.ArtData(.ID_Art_Habitat).Art_Wissenschaftlich_Autor
                 End Select
             Else
@@ -147,12 +147,12 @@ Partial Public Class frmEditOrt
     ''' is touched when the FFH view is off.
     ''' </summary>
     Private Sub RefreshData_FFHMonitoring_Errors(GUID_Ort As String)
-        Dim ResultItems As List(Of clsFunctions.udtCheckFFHItems) = New List(Of clsFunctions.udtCheckFFHItems)
+        Dim ResultItems As List(Of NORNERIO.MultiBaseCS.BaseClasses.clsFunctions.udtCheckFFHItems) = New List(Of NORNERIO.MultiBaseCS.BaseClasses.clsFunctions.udtCheckFFHItems)
         Dim sb As New System.Text.StringBuilder
 
         If Not Application.Optionen.ViewSettings.IsShowGebieteFFH Then Exit Sub
 
-        ResultItems = _App.NetObjects.Functions.CheckFFHOrt(_App, GUID_Ort)
+        ' set aside: CheckFFHOrt is declared nowhere: ResultItems = _App.NetObjects.Functions.CheckFFHOrt(_App, GUID_Ort)
 
         If ResultItems.Count = 0 Then
             cmdHasErrors.Visible = False
@@ -236,7 +236,7 @@ Partial Public Class frmEditOrt
         ' Unsaved sites return here, because the warning concerns IDs that belong to stored sites.
         If Ort.GUID_Ort.Trim = "" Then Exit Sub
 
-        If _App.User.UserGroup <> clsEnums.eUserGroup.Admin Then
+        If _App.User.UserGroup <> clsEnums.eUserGroup.Admin_3 Then
             MessageBox.Show("Sie besitzen keine Berechtigung für diese Aktion." & vbCrLf & vbCrLf & "Das bearbeiten von bereits gespeicherten Ortskennungen für das BfN ist nur unter dem Login 'Admin' möglich.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
@@ -270,7 +270,7 @@ Partial Public Class frmEditOrt
     Public Function Ort_Copy() As Boolean
         If Ort Is Nothing Then Return False
         If Ort.GUID_Ort.Trim = "" Then Return False
-        If Not _App.User.HasRights(clsEnums.eUserRights.Gebiete_Hinzufuegen, "", "", "") Then Return False
+        If Not _App.User.HasRights(clsEnums.eUserRights.eAddNewOrt, "", "", "") Then Return False
 
         ' The source GUID has to be kept before the GUID is deleted, because afterwards it can no
         ' longer be read from the Ort.

@@ -34,23 +34,23 @@ Partial Public Class frmEditOrt
 
             ' VB's Or does not short-circuit, so InCache is evaluated even when DataTable is
             ' Nothing. The table is built on first use. It is rebuilt whenever the
-            ' Biogeographischeregion dataset is no longer in the shared cache.
+            ' Toleranz dataset is no longer in the shared cache.
             If (txtToleranz.DataTable Is Nothing) Or 'cache
-               (Not _App.NetObjects.ComboBoxDatasets.InCache(eComboDatasetTyp.Biogeographischeregion)) Then
+               (Not _App.NetObjects.ComboBoxDatasets.InCache(eComboDatasetTyp.Toleranz)) Then
                 alControls.Clear()
                 ' alControls is shared by all blocks and cleared before each use. It holds
                 ' only the display-member column name of the dataset being bound.
-                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Biogeographischeregion))
+                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Toleranz))
                 oFT = txtToleranz
                 With oFT
-                    .Type = Standard.Controls.FilterTextBox.eType.Long
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
                     ' This runs only on first use or when the cache check above forces a
                     ' rebuild. On later calls DataTable is no longer Nothing and the Else
                     ' branch runs instead.
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Biogeographischeregion), _
-                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Biogeographischeregion), _
-                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Biogeographischeregion), alControls)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Toleranz), _
+                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Toleranz), _
+                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Toleranz), alControls)
                     ' Only the region, biotope, quality, water-body and two of the no-Else
                     ' lookups set this flag. The others keep the control's own default.
                     .IsShowAllIfOnlyOneLeft = True
@@ -59,13 +59,13 @@ Partial Public Class frmEditOrt
                 ' A table that is kept goes through ClearValues before the current value is
                 ' checked. ContainsValue and AddValue below therefore work on the table as
                 ' ClearValues leaves it.
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtToleranz.DataTable, eComboDatasetTyp.Biogeographischeregion)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtToleranz.DataTable, eComboDatasetTyp.Toleranz)
             End If
 
             ' The lookup must contain the value about to be assigned. A value missing from the
             ' reference data is added to this control's table rather than dropped.
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtToleranz.DataTable, eComboDatasetTyp.Biogeographischeregion, sValue) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtToleranz.DataTable, eComboDatasetTyp.Biogeographischeregion, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtToleranz.DataTable, eComboDatasetTyp.Toleranz, sValue) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtToleranz.DataTable, eComboDatasetTyp.Toleranz, sValue)
             End If
 
             ' The refresh runs after the value has been ensured in the table and before it is
@@ -86,26 +86,26 @@ Partial Public Class frmEditOrt
             ' both sides, IsUpdated also runs when DataTable is Nothing, using the control's
             ' initial Ticks.
             If (txtRegion.DataTable Is Nothing) Or 'cache
-               (_App.NetObjects.ComboBoxDatasets.IsUpdated(eComboDatasetTyp.RegionenRoss_und_Reitertabellen, txtRegion.Ticks)) Then
+               (_App.NetObjects.ComboBoxDatasets.IsUpdated(eComboDatasetTyp.Region, txtRegion.Ticks)) Then
                 alControls.Clear()
-                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.RegionenRoss_und_Reitertabellen))
+                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Region))
                 oFT = txtRegion
                 With oFT
                     ' Uses the String type, unlike the Long type used by most lookups in this
                     ' method.
-                    .Type = Standard.Controls.FilterTextBox.eType.String
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.RegionenRoss_und_Reitertabellen), _
-                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.RegionenRoss_und_Reitertabellen), _
-                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.RegionenRoss_und_Reitertabellen), alControls)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Region), _
+                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Region), _
+                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Region), alControls)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtRegion.DataTable, eComboDatasetTyp.RegionenRoss_und_Reitertabellen)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtRegion.DataTable, eComboDatasetTyp.Region)
             End If
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtRegion.DataTable, eComboDatasetTyp.RegionenRoss_und_Reitertabellen, sValue) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtRegion.DataTable, eComboDatasetTyp.RegionenRoss_und_Reitertabellen, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtRegion.DataTable, eComboDatasetTyp.Region, sValue) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtRegion.DataTable, eComboDatasetTyp.Region, sValue)
             End If
 
             If txtRegion.MustRefresh Then txtRegion.Refresh()
@@ -115,7 +115,7 @@ Partial Public Class frmEditOrt
             ' The stamp is stored after the table is filled and the value set. The next call
             ' then rebuilds only if the dataset changes after this point. Without this step
             ' the control keeps comparing against the stamp it held before.
-            txtRegion.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(eComboDatasetTyp.RegionenRoss_und_Reitertabellen)
+            txtRegion.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(eComboDatasetTyp.Region)
 
         End If
 
@@ -124,29 +124,29 @@ Partial Public Class frmEditOrt
             ' FT = Filter-Textbox
             Dim oFT As Standard.Controls.FilterTextBox
 
-            ' Same rule as the Biogeographischeregion block: the table is rebuilt on first use
-            ' or when the Biotoptyp dataset has left the cache, and both sides of Or are
+            ' Same rule as the Toleranz block: the table is rebuilt on first use
+            ' or when the Biotop dataset has left the cache, and both sides of Or are
             ' evaluated.
             If (txtBiotop.DataTable Is Nothing) Or 'cache
-               (Not _App.NetObjects.ComboBoxDatasets.InCache(eComboDatasetTyp.Biotoptyp)) Then
+               (Not _App.NetObjects.ComboBoxDatasets.InCache(eComboDatasetTyp.Biotop)) Then
                 alControls.Clear()
-                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Biotoptyp))
+                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Biotop))
                 oFT = txtBiotop
                 With oFT
-                    .Type = Standard.Controls.FilterTextBox.eType.Long
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Biotoptyp), _
-                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Biotoptyp), _
-                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Biotoptyp), alControls)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Biotop), _
+                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Biotop), _
+                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Biotop), alControls)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
                 ' The kept table is passed through ClearValues before the value check below.
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtBiotop.DataTable, eComboDatasetTyp.Biotoptyp)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtBiotop.DataTable, eComboDatasetTyp.Biotop)
             End If
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBiotop.DataTable, eComboDatasetTyp.Biotoptyp, sValue) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtBiotop.DataTable, eComboDatasetTyp.Biotoptyp, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBiotop.DataTable, eComboDatasetTyp.Biotop, sValue) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtBiotop.DataTable, eComboDatasetTyp.Biotop, sValue)
             End If
 
             If txtBiotop.MustRefresh Then txtBiotop.Refresh()
@@ -160,27 +160,27 @@ Partial Public Class frmEditOrt
 
             Dim oFT As Standard.Controls.FilterTextBox
 
-            ' The table is rebuilt on first use or when the Qualität dataset is no longer
+            ' The table is rebuilt on first use or when the Qualitaet dataset is no longer
             ' cached, and both sides of Or are evaluated.
             If (txtQualitaet.DataTable Is Nothing) Or 'cache
-               (Not _App.NetObjects.ComboBoxDatasets.InCache(eComboDatasetTyp.Qualität)) Then
+               (Not _App.NetObjects.ComboBoxDatasets.InCache(eComboDatasetTyp.Qualitaet)) Then
                 alControls.Clear()
-                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Qualität))
+                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Qualitaet))
                 oFT = txtQualitaet
                 With oFT
-                    .Type = Standard.Controls.FilterTextBox.eType.Long
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Qualität), _
-                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Qualität), _
-                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Qualität), alControls)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Qualitaet), _
+                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Qualitaet), _
+                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Qualitaet), alControls)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtQualitaet.DataTable, eComboDatasetTyp.Qualität)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtQualitaet.DataTable, eComboDatasetTyp.Qualitaet)
             End If
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtQualitaet.DataTable, eComboDatasetTyp.Qualität, sValue) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtQualitaet.DataTable, eComboDatasetTyp.Qualität, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtQualitaet.DataTable, eComboDatasetTyp.Qualitaet, sValue) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtQualitaet.DataTable, eComboDatasetTyp.Qualitaet, sValue)
             End If
 
             If txtQualitaet.MustRefresh Then txtQualitaet.Refresh()
@@ -189,7 +189,7 @@ Partial Public Class frmEditOrt
 
         End If
 
-        ' One of four person lookups, all bound to the Personen dataset.
+        ' One of four person lookups, all bound to the Beobachter dataset.
         If Control Is txtBetreuer Then
 
             ' Blank or whitespace-only input is replaced by the string form of Guid.Empty. The
@@ -198,18 +198,18 @@ Partial Public Class frmEditOrt
             If sValue.Trim = "" Then sValue = System.Guid.Empty.ToString
 
             If (txtBetreuer.DataTable Is Nothing) Or 'cache
-               (_App.NetObjects.ComboBoxDatasets.IsUpdated(eComboDatasetTyp.Personen, txtBetreuer.Ticks)) Then
+               (_App.NetObjects.ComboBoxDatasets.IsUpdated(eComboDatasetTyp.Beobachter, txtBetreuer.Ticks)) Then
                 alControls.Clear()
-                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Personen))
+                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Beobachter))
                 With txtBetreuer
-                    .Type = Standard.Controls.FilterTextBox.eType.Long
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Personen), _
-                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Personen), _
-                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Personen), alControls)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Beobachter), _
+                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Beobachter), _
+                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Beobachter), alControls)
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtBetreuer.DataTable, eComboDatasetTyp.Personen)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtBetreuer.DataTable, eComboDatasetTyp.Beobachter)
             End If
 
             ' In the person blocks the value is assigned, the table refreshed and Ticks
@@ -219,12 +219,12 @@ Partial Public Class frmEditOrt
 
             If txtBetreuer.MustRefresh Then txtBetreuer.Refresh()
 
-            ' Records the Personen stamp for this control only; the other person lookups keep
+            ' Records the Beobachter stamp for this control only; the other person lookups keep
             ' their own.
-            txtBetreuer.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(eComboDatasetTyp.Personen)
+            txtBetreuer.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(eComboDatasetTyp.Beobachter)
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBetreuer.DataTable, eComboDatasetTyp.Personen, sValue) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtBetreuer.DataTable, eComboDatasetTyp.Personen, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBetreuer.DataTable, eComboDatasetTyp.Beobachter, sValue) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtBetreuer.DataTable, eComboDatasetTyp.Beobachter, sValue)
             End If
 
         End If
@@ -236,29 +236,29 @@ Partial Public Class frmEditOrt
             If sValue.Trim = "" Then sValue = System.Guid.Empty.ToString
 
             If (txtEigentuemer.DataTable Is Nothing) Or 'cache
-               (_App.NetObjects.ComboBoxDatasets.IsUpdated(eComboDatasetTyp.Personen, txtEigentuemer.Ticks)) Then
+               (_App.NetObjects.ComboBoxDatasets.IsUpdated(eComboDatasetTyp.Beobachter, txtEigentuemer.Ticks)) Then
                 alControls.Clear()
-                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Personen))
+                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Beobachter))
                 With txtEigentuemer
-                    .Type = Standard.Controls.FilterTextBox.eType.Long
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Personen), _
-                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Personen), _
-                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Personen), alControls)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Beobachter), _
+                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Beobachter), _
+                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Beobachter), alControls)
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtEigentuemer.DataTable, eComboDatasetTyp.Personen)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtEigentuemer.DataTable, eComboDatasetTyp.Beobachter)
             End If
 
             txtEigentuemer.Value = sValue
 
             If txtEigentuemer.MustRefresh Then txtEigentuemer.Refresh()
 
-            ' Records the Personen stamp for this control only.
-            txtEigentuemer.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(eComboDatasetTyp.Personen)
+            ' Records the Beobachter stamp for this control only.
+            txtEigentuemer.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(eComboDatasetTyp.Beobachter)
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtEigentuemer.DataTable, eComboDatasetTyp.Personen, sValue) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtEigentuemer.DataTable, eComboDatasetTyp.Personen, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtEigentuemer.DataTable, eComboDatasetTyp.Beobachter, sValue) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtEigentuemer.DataTable, eComboDatasetTyp.Beobachter, sValue)
             End If
 
         End If
@@ -269,29 +269,29 @@ Partial Public Class frmEditOrt
             If sValue.Trim = "" Then sValue = System.Guid.Empty.ToString
 
             If (txtPaechter.DataTable Is Nothing) Or 'cache
-               (_App.NetObjects.ComboBoxDatasets.IsUpdated(eComboDatasetTyp.Personen, txtPaechter.Ticks)) Then
+               (_App.NetObjects.ComboBoxDatasets.IsUpdated(eComboDatasetTyp.Beobachter, txtPaechter.Ticks)) Then
                 alControls.Clear()
-                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Personen))
+                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Beobachter))
                 With txtPaechter
-                    .Type = Standard.Controls.FilterTextBox.eType.Long
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Personen), _
-                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Personen), _
-                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Personen), alControls)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Beobachter), _
+                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Beobachter), _
+                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Beobachter), alControls)
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtPaechter.DataTable, eComboDatasetTyp.Personen)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtPaechter.DataTable, eComboDatasetTyp.Beobachter)
             End If
 
             txtPaechter.Value = sValue
 
             If txtPaechter.MustRefresh Then txtPaechter.Refresh()
 
-            ' Records the Personen stamp for this control only.
-            txtPaechter.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(eComboDatasetTyp.Personen)
+            ' Records the Beobachter stamp for this control only.
+            txtPaechter.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(eComboDatasetTyp.Beobachter)
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtPaechter.DataTable, eComboDatasetTyp.Personen, sValue) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtPaechter.DataTable, eComboDatasetTyp.Personen, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtPaechter.DataTable, eComboDatasetTyp.Beobachter, sValue) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtPaechter.DataTable, eComboDatasetTyp.Beobachter, sValue)
             End If
 
         End If
@@ -302,29 +302,29 @@ Partial Public Class frmEditOrt
             If sValue.Trim = "" Then sValue = System.Guid.Empty.ToString
 
             If (txtBearbeiter.DataTable Is Nothing) Or 'cache
-               (_App.NetObjects.ComboBoxDatasets.IsUpdated(eComboDatasetTyp.Personen, txtBearbeiter.Ticks)) Then
+               (_App.NetObjects.ComboBoxDatasets.IsUpdated(eComboDatasetTyp.Beobachter, txtBearbeiter.Ticks)) Then
                 alControls.Clear()
-                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Personen))
+                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Beobachter))
                 With txtBearbeiter
-                    .Type = Standard.Controls.FilterTextBox.eType.Long
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Personen), _
-                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Personen), _
-                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Personen), alControls)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Beobachter), _
+                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Beobachter), _
+                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Beobachter), alControls)
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtBearbeiter.DataTable, eComboDatasetTyp.Personen)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtBearbeiter.DataTable, eComboDatasetTyp.Beobachter)
             End If
 
             txtBearbeiter.Value = sValue
 
             If txtBearbeiter.MustRefresh Then txtBearbeiter.Refresh()
 
-            ' Records the Personen stamp for this control only.
-            txtBearbeiter.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(eComboDatasetTyp.Personen)
+            ' Records the Beobachter stamp for this control only.
+            txtBearbeiter.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(eComboDatasetTyp.Beobachter)
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBearbeiter.DataTable, eComboDatasetTyp.Personen, sValue) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtBearbeiter.DataTable, eComboDatasetTyp.Personen, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBearbeiter.DataTable, eComboDatasetTyp.Beobachter, sValue) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtBearbeiter.DataTable, eComboDatasetTyp.Beobachter, sValue)
             End If
 
         End If
@@ -335,25 +335,25 @@ Partial Public Class frmEditOrt
             Dim oFT As Standard.Controls.FilterTextBox
 
             ' The table is bound only once per control. After that, later calls never rebind
-            ' it even if the Gewässertypen dataset changes, and only ClearValues runs on the
+            ' it even if the Gebiete_Gewaessertyp dataset changes, and only ClearValues runs on the
             ' kept table.
             If txtGewaessertyp.DataTable Is Nothing Then
                 alControls.Clear()
-                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Gewässertypen))
+                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Gebiete_Gewaessertyp))
                 oFT = txtGewaessertyp
                 With oFT
-                    .Type = Standard.Controls.FilterTextBox.eType.Long
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Gewässertypen), _
-                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Gewässertypen), _
-                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Gewässertypen), alControls)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Gebiete_Gewaessertyp), _
+                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Gebiete_Gewaessertyp), _
+                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Gebiete_Gewaessertyp), alControls)
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtGewaessertyp.DataTable, eComboDatasetTyp.Gewässertypen)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtGewaessertyp.DataTable, eComboDatasetTyp.Gebiete_Gewaessertyp)
             End If
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtGewaessertyp.DataTable, eComboDatasetTyp.Gewässertypen, sValue) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtGewaessertyp.DataTable, eComboDatasetTyp.Gewässertypen, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtGewaessertyp.DataTable, eComboDatasetTyp.Gebiete_Gewaessertyp, sValue) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtGewaessertyp.DataTable, eComboDatasetTyp.Gebiete_Gewaessertyp, sValue)
             End If
 
             ' In this and the following bind-once blocks the value is assigned before the
@@ -373,21 +373,21 @@ Partial Public Class frmEditOrt
             ' ClearValues.
             If txtKastentyp.DataTable Is Nothing Then
                 alControls.Clear()
-                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Kastentypen))
+                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Gebiete_KastenTyp))
                 oFT = txtKastentyp
                 With oFT
-                    .Type = Standard.Controls.FilterTextBox.eType.Long
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Kastentypen), _
-                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Kastentypen), _
-                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Kastentypen), alControls)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Gebiete_KastenTyp), _
+                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Gebiete_KastenTyp), _
+                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Gebiete_KastenTyp), alControls)
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtKastentyp.DataTable, eComboDatasetTyp.Kastentypen)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtKastentyp.DataTable, eComboDatasetTyp.Gebiete_KastenTyp)
             End If
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtKastentyp.DataTable, eComboDatasetTyp.Kastentypen, sValue) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtKastentyp.DataTable, eComboDatasetTyp.Kastentypen, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtKastentyp.DataTable, eComboDatasetTyp.Gebiete_KastenTyp, sValue) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtKastentyp.DataTable, eComboDatasetTyp.Gebiete_KastenTyp, sValue)
             End If
 
             txtKastentyp.Value = sValue
@@ -405,21 +405,21 @@ Partial Public Class frmEditOrt
             ' ClearValues.
             If txtLandschaftstyp.DataTable Is Nothing Then
                 alControls.Clear()
-                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Landschaftstypen))
+                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Gebiete_Landschaftstyp))
                 oFT = txtLandschaftstyp
                 With oFT
-                    .Type = Standard.Controls.FilterTextBox.eType.Long
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Landschaftstypen), _
-                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Landschaftstypen), _
-                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Landschaftstypen), alControls)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Gebiete_Landschaftstyp), _
+                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Gebiete_Landschaftstyp), _
+                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Gebiete_Landschaftstyp), alControls)
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtLandschaftstyp.DataTable, eComboDatasetTyp.Landschaftstypen)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtLandschaftstyp.DataTable, eComboDatasetTyp.Gebiete_Landschaftstyp)
             End If
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtLandschaftstyp.DataTable, eComboDatasetTyp.Landschaftstypen, sValue) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtLandschaftstyp.DataTable, eComboDatasetTyp.Landschaftstypen, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtLandschaftstyp.DataTable, eComboDatasetTyp.Gebiete_Landschaftstyp, sValue) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtLandschaftstyp.DataTable, eComboDatasetTyp.Gebiete_Landschaftstyp, sValue)
             End If
 
             txtLandschaftstyp.Value = sValue
@@ -437,21 +437,21 @@ Partial Public Class frmEditOrt
             ' ClearValues.
             If txtEinzugsgebiet.DataTable Is Nothing Then
                 alControls.Clear()
-                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.NATOEinzugsgebiet))
+                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Gebiete_Einzugsgebiet))
                 oFT = txtEinzugsgebiet
                 With oFT
-                    .Type = Standard.Controls.FilterTextBox.eType.Long
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.NATOEinzugsgebiet), _
-                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.NATOEinzugsgebiet), _
-                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.NATOEinzugsgebiet), alControls)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Gebiete_Einzugsgebiet), _
+                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Gebiete_Einzugsgebiet), _
+                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Gebiete_Einzugsgebiet), alControls)
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtEinzugsgebiet.DataTable, eComboDatasetTyp.NATOEinzugsgebiet)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtEinzugsgebiet.DataTable, eComboDatasetTyp.Gebiete_Einzugsgebiet)
             End If
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtEinzugsgebiet.DataTable, eComboDatasetTyp.NATOEinzugsgebiet, sValue) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtEinzugsgebiet.DataTable, eComboDatasetTyp.NATOEinzugsgebiet, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtEinzugsgebiet.DataTable, eComboDatasetTyp.Gebiete_Einzugsgebiet, sValue) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtEinzugsgebiet.DataTable, eComboDatasetTyp.Gebiete_Einzugsgebiet, sValue)
             End If
 
             txtEinzugsgebiet.Value = sValue
@@ -469,21 +469,21 @@ Partial Public Class frmEditOrt
             ' ClearValues.
             If txtNaturraum.DataTable Is Nothing Then
                 alControls.Clear()
-                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Naturräume))
+                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Gebiete_Naturraum))
                 oFT = txtNaturraum
                 With oFT
-                    .Type = Standard.Controls.FilterTextBox.eType.Long
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Naturräume), _
-                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Naturräume), _
-                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Naturräume), alControls)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Gebiete_Naturraum), _
+                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Gebiete_Naturraum), _
+                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Gebiete_Naturraum), alControls)
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtNaturraum.DataTable, eComboDatasetTyp.Naturräume)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtNaturraum.DataTable, eComboDatasetTyp.Gebiete_Naturraum)
             End If
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtNaturraum.DataTable, eComboDatasetTyp.Naturräume, sValue) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtNaturraum.DataTable, eComboDatasetTyp.Naturräume, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtNaturraum.DataTable, eComboDatasetTyp.Gebiete_Naturraum, sValue) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtNaturraum.DataTable, eComboDatasetTyp.Gebiete_Naturraum, sValue)
             End If
 
             txtNaturraum.Value = sValue
@@ -499,22 +499,22 @@ Partial Public Class frmEditOrt
 
             If txtOrtsstatus.DataTable Is Nothing Then
                 alControls.Clear()
-                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Ortsstatus))
+                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Gebiete_Ortsstatus))
                 oFT = txtOrtsstatus
                 With oFT
                     ' This is the only lookup in this method that uses the Dropdown type.
-                    .Type = Standard.Controls.FilterTextBox.eType.Dropdown
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Ortsstatus), _
-                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Ortsstatus), _
-                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Ortsstatus), alControls)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Gebiete_Ortsstatus), _
+                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Gebiete_Ortsstatus), _
+                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Gebiete_Ortsstatus), alControls)
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtOrtsstatus.DataTable, eComboDatasetTyp.Ortsstatus)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtOrtsstatus.DataTable, eComboDatasetTyp.Gebiete_Ortsstatus)
             End If
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtOrtsstatus.DataTable, eComboDatasetTyp.Ortsstatus, sValue) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtOrtsstatus.DataTable, eComboDatasetTyp.Ortsstatus, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtOrtsstatus.DataTable, eComboDatasetTyp.Gebiete_Ortsstatus, sValue) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtOrtsstatus.DataTable, eComboDatasetTyp.Gebiete_Ortsstatus, sValue)
             End If
 
             txtOrtsstatus.Value = sValue
@@ -525,26 +525,26 @@ Partial Public Class frmEditOrt
 
         If Control Is txtGewaesser Then
 
-            ' The table is rebuilt on first use or when the Gewässer dataset changed since
+            ' The table is rebuilt on first use or when the Gewaesser dataset changed since
             ' this control's stored Ticks, and both sides of Or are evaluated.
             If (txtGewaesser.DataTable Is Nothing) Or 'cache
-               (_App.NetObjects.ComboBoxDatasets.IsUpdated(eComboDatasetTyp.Gewässer, txtGewaesser.Ticks)) Then
+               (_App.NetObjects.ComboBoxDatasets.IsUpdated(eComboDatasetTyp.Gewaesser, txtGewaesser.Ticks)) Then
                 alControls.Clear()
-                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Gewässer))
+                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Gewaesser))
                 With txtGewaesser
-                    .Type = Standard.Controls.FilterTextBox.eType.String
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Gewässer), _
-                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Gewässer), _
-                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Gewässer), alControls)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Gewaesser), _
+                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Gewaesser), _
+                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Gewaesser), alControls)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtGewaesser.DataTable, eComboDatasetTyp.Gewässer)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtGewaesser.DataTable, eComboDatasetTyp.Gewaesser)
             End If
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtGewaesser.DataTable, eComboDatasetTyp.Gewässer, sValue) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtGewaesser.DataTable, eComboDatasetTyp.Gewässer, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtGewaesser.DataTable, eComboDatasetTyp.Gewaesser, sValue) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtGewaesser.DataTable, eComboDatasetTyp.Gewaesser, sValue)
             End If
 
             If txtGewaesser.MustRefresh Then txtGewaesser.Refresh()
@@ -553,7 +553,7 @@ Partial Public Class frmEditOrt
 
             ' Recorded after the value is set, so the next IsUpdated check compares against
             ' the dataset state seen on this call.
-            txtGewaesser.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(eComboDatasetTyp.Gewässer)
+            txtGewaesser.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(eComboDatasetTyp.Gewaesser)
 
         End If
 
@@ -566,21 +566,21 @@ Partial Public Class frmEditOrt
             ' ClearValues.
             If txtBiberrevierdetail.DataTable Is Nothing Then
                 alControls.Clear()
-                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Biberrevierdetail))
+                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Gebiete_Biberrevierdetail))
                 oFT = txtBiberrevierdetail
                 With oFT
-                    .Type = Standard.Controls.FilterTextBox.eType.Long
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Biberrevierdetail), _
-                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Biberrevierdetail), _
-                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Biberrevierdetail), alControls)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Gebiete_Biberrevierdetail), _
+                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Gebiete_Biberrevierdetail), _
+                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Gebiete_Biberrevierdetail), alControls)
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtBiberrevierdetail.DataTable, eComboDatasetTyp.Biberrevierdetail)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtBiberrevierdetail.DataTable, eComboDatasetTyp.Gebiete_Biberrevierdetail)
             End If
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBiberrevierdetail.DataTable, eComboDatasetTyp.Biberrevierdetail, sValue) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtBiberrevierdetail.DataTable, eComboDatasetTyp.Biberrevierdetail, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBiberrevierdetail.DataTable, eComboDatasetTyp.Gebiete_Biberrevierdetail, sValue) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtBiberrevierdetail.DataTable, eComboDatasetTyp.Gebiete_Biberrevierdetail, sValue)
             End If
 
             txtBiberrevierdetail.Value = sValue
@@ -604,15 +604,15 @@ Partial Public Class frmEditOrt
             ' without being added.
             If txtSynchronisation.DataTable Is Nothing Then
                 alControls.Clear()
-                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.SynonymeNames))
+                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Synchronisation))
 
                 oFT = txtSynchronisation
                 With oFT
-                    .Type = Standard.Controls.FilterTextBox.eType.Long
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.SynonymeNames), _
-                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.SynonymeNames), _
-                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.SynonymeNames), alControls)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Synchronisation), _
+                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Synchronisation), _
+                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Synchronisation), alControls)
                     .IsShowAllIfOnlyOneLeft = True
 
                 End With
@@ -639,15 +639,15 @@ Partial Public Class frmEditOrt
             ' table is reused as built.
             If txtSchutzwuerdigkeit.DataTable Is Nothing Then
                 alControls.Clear()
-                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Ermittlungsverfahren))
+                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.JaNein))
 
                 oFT = txtSchutzwuerdigkeit
                 With oFT
-                    .Type = Standard.Controls.FilterTextBox.eType.Long
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Ermittlungsverfahren), _
-                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Ermittlungsverfahren), _
-                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Ermittlungsverfahren), alControls)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.JaNein), _
+                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.JaNein), _
+                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.JaNein), alControls)
                     .IsShowAllIfOnlyOneLeft = True
 
                 End With
@@ -670,21 +670,21 @@ Partial Public Class frmEditOrt
             If (txtPflanzengesellschaft.DataTable Is Nothing) Then
 
                 alControls.Clear()
-                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Pflanzengesellschaften))
+                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Gebiete_Pflanzengesellschaft))
                 With txtPflanzengesellschaft
-                    .Type = Standard.Controls.FilterTextBox.eType.Long
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Pflanzengesellschaften), _
-                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Pflanzengesellschaften), _
-                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Pflanzengesellschaften), alControls)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Gebiete_Pflanzengesellschaft), _
+                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Gebiete_Pflanzengesellschaft), _
+                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Gebiete_Pflanzengesellschaft), alControls)
 
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtPflanzengesellschaft.DataTable, eComboDatasetTyp.Pflanzengesellschaften)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtPflanzengesellschaft.DataTable, eComboDatasetTyp.Gebiete_Pflanzengesellschaft)
             End If
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtPflanzengesellschaft.DataTable, eComboDatasetTyp.Pflanzengesellschaften, sValue) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtPflanzengesellschaft.DataTable, eComboDatasetTyp.Pflanzengesellschaften, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtPflanzengesellschaft.DataTable, eComboDatasetTyp.Gebiete_Pflanzengesellschaft, sValue) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtPflanzengesellschaft.DataTable, eComboDatasetTyp.Gebiete_Pflanzengesellschaft, sValue)
             End If
 
             txtPflanzengesellschaft.Value = sValue
@@ -701,21 +701,21 @@ Partial Public Class frmEditOrt
             If (txtWasserhaushalt.DataTable Is Nothing) Then
 
                 alControls.Clear()
-                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Wasserhaushalt))
+                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Gebiete_Wasserhaushalt))
                 With txtWasserhaushalt
-                    .Type = Standard.Controls.FilterTextBox.eType.Long
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Wasserhaushalt), _
-                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Wasserhaushalt), _
-                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Wasserhaushalt), alControls)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Gebiete_Wasserhaushalt), _
+                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Gebiete_Wasserhaushalt), _
+                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Gebiete_Wasserhaushalt), alControls)
 
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtWasserhaushalt.DataTable, eComboDatasetTyp.Wasserhaushalt)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtWasserhaushalt.DataTable, eComboDatasetTyp.Gebiete_Wasserhaushalt)
             End If
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtWasserhaushalt.DataTable, eComboDatasetTyp.Wasserhaushalt, sValue) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtWasserhaushalt.DataTable, eComboDatasetTyp.Wasserhaushalt, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtWasserhaushalt.DataTable, eComboDatasetTyp.Gebiete_Wasserhaushalt, sValue) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtWasserhaushalt.DataTable, eComboDatasetTyp.Gebiete_Wasserhaushalt, sValue)
             End If
 
             txtWasserhaushalt.Value = sValue
@@ -732,22 +732,22 @@ Partial Public Class frmEditOrt
             If (txtLichtverhaeltnisse.DataTable Is Nothing) Then
 
                 alControls.Clear()
-                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Lichtverhältnisse))
+                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Gebiete_Lichtverhaeltnisse))
                 With txtLichtverhaeltnisse
-                    .Type = Standard.Controls.FilterTextBox.eType.Long
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Lichtverhältnisse), _
-                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Lichtverhältnisse), _
-                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Lichtverhältnisse), alControls)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Gebiete_Lichtverhaeltnisse), _
+                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Gebiete_Lichtverhaeltnisse), _
+                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Gebiete_Lichtverhaeltnisse), alControls)
 
 
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtLichtverhaeltnisse.DataTable, eComboDatasetTyp.Lichtverhältnisse)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtLichtverhaeltnisse.DataTable, eComboDatasetTyp.Gebiete_Lichtverhaeltnisse)
             End If
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtLichtverhaeltnisse.DataTable, eComboDatasetTyp.Lichtverhältnisse, sValue) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtLichtverhaeltnisse.DataTable, eComboDatasetTyp.Lichtverhältnisse, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtLichtverhaeltnisse.DataTable, eComboDatasetTyp.Gebiete_Lichtverhaeltnisse, sValue) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtLichtverhaeltnisse.DataTable, eComboDatasetTyp.Gebiete_Lichtverhaeltnisse, sValue)
             End If
 
             txtLichtverhaeltnisse.Value = sValue
@@ -764,22 +764,22 @@ Partial Public Class frmEditOrt
             If (txtNutzung.DataTable Is Nothing) Then
 
                 alControls.Clear()
-                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Nutzung))
+                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Gebiete_Nutzung))
                 With txtNutzung
-                    .Type = Standard.Controls.FilterTextBox.eType.Long
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Nutzung), _
-                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Nutzung), _
-                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Nutzung), alControls)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Gebiete_Nutzung), _
+                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Gebiete_Nutzung), _
+                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Gebiete_Nutzung), alControls)
 
 
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtNutzung.DataTable, eComboDatasetTyp.Nutzung)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtNutzung.DataTable, eComboDatasetTyp.Gebiete_Nutzung)
             End If
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtNutzung.DataTable, eComboDatasetTyp.Nutzung, sValue) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtNutzung.DataTable, eComboDatasetTyp.Nutzung, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtNutzung.DataTable, eComboDatasetTyp.Gebiete_Nutzung, sValue) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtNutzung.DataTable, eComboDatasetTyp.Gebiete_Nutzung, sValue)
             End If
 
             txtNutzung.Value = sValue
@@ -796,22 +796,22 @@ Partial Public Class frmEditOrt
             If (txtNutzungIntensitaet.DataTable Is Nothing) Then
 
                 alControls.Clear()
-                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Nutzungsintensität))
+                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Gebiete_Nutzung_Intensitaet))
                 With txtNutzungIntensitaet
-                    .Type = Standard.Controls.FilterTextBox.eType.Long
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Nutzungsintensität), _
-                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Nutzungsintensität), _
-                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Nutzungsintensität), alControls)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Gebiete_Nutzung_Intensitaet), _
+                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Gebiete_Nutzung_Intensitaet), _
+                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Gebiete_Nutzung_Intensitaet), alControls)
 
 
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtNutzungIntensitaet.DataTable, eComboDatasetTyp.Nutzungsintensität)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtNutzungIntensitaet.DataTable, eComboDatasetTyp.Gebiete_Nutzung_Intensitaet)
             End If
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtNutzungIntensitaet.DataTable, eComboDatasetTyp.Nutzungsintensität, sValue) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtNutzungIntensitaet.DataTable, eComboDatasetTyp.Nutzungsintensität, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtNutzungIntensitaet.DataTable, eComboDatasetTyp.Gebiete_Nutzung_Intensitaet, sValue) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtNutzungIntensitaet.DataTable, eComboDatasetTyp.Gebiete_Nutzung_Intensitaet, sValue)
             End If
 
             txtNutzungIntensitaet.Value = sValue
@@ -828,22 +828,22 @@ Partial Public Class frmEditOrt
             If (txtVerteilungDerArt.DataTable Is Nothing) Then
 
                 alControls.Clear()
-                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Verteilung_x_Art))
+                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Gebiete_Verteilung_der_Art))
                 With txtVerteilungDerArt
-                    .Type = Standard.Controls.FilterTextBox.eType.Long
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Verteilung_x_Art), _
-                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Verteilung_x_Art), _
-                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Verteilung_x_Art), alControls)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Gebiete_Verteilung_der_Art), _
+                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Gebiete_Verteilung_der_Art), _
+                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Gebiete_Verteilung_der_Art), alControls)
 
 
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtVerteilungDerArt.DataTable, eComboDatasetTyp.Verteilung_x_Art)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtVerteilungDerArt.DataTable, eComboDatasetTyp.Gebiete_Verteilung_der_Art)
             End If
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtVerteilungDerArt.DataTable, eComboDatasetTyp.Verteilung_x_Art, sValue) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtVerteilungDerArt.DataTable, eComboDatasetTyp.Verteilung_x_Art, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtVerteilungDerArt.DataTable, eComboDatasetTyp.Gebiete_Verteilung_der_Art, sValue) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtVerteilungDerArt.DataTable, eComboDatasetTyp.Gebiete_Verteilung_der_Art, sValue)
             End If
 
             txtVerteilungDerArt.Value = sValue
@@ -860,22 +860,22 @@ Partial Public Class frmEditOrt
             If (txtExposition.DataTable Is Nothing) Then
 
                 alControls.Clear()
-                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Exposition))
+                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Gebiete_Exposition))
                 With txtExposition
-                    .Type = Standard.Controls.FilterTextBox.eType.Long
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Exposition), _
-                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Exposition), _
-                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Exposition), alControls)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Gebiete_Exposition), _
+                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Gebiete_Exposition), _
+                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Gebiete_Exposition), alControls)
 
 
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtExposition.DataTable, eComboDatasetTyp.Exposition)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtExposition.DataTable, eComboDatasetTyp.Gebiete_Exposition)
             End If
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtExposition.DataTable, eComboDatasetTyp.Exposition, sValue) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtExposition.DataTable, eComboDatasetTyp.Exposition, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtExposition.DataTable, eComboDatasetTyp.Gebiete_Exposition, sValue) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtExposition.DataTable, eComboDatasetTyp.Gebiete_Exposition, sValue)
             End If
 
             txtExposition.Value = sValue
@@ -892,22 +892,22 @@ Partial Public Class frmEditOrt
             If (txtBeeintraechtigung.DataTable Is Nothing) Then
 
                 alControls.Clear()
-                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Beeinträchtigung))
+                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Gebiete_Beeintraechtigung))
                 With txtBeeintraechtigung
-                    .Type = Standard.Controls.FilterTextBox.eType.Long
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Beeinträchtigung), _
-                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Beeinträchtigung), _
-                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Beeinträchtigung), alControls)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Gebiete_Beeintraechtigung), _
+                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Gebiete_Beeintraechtigung), _
+                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Gebiete_Beeintraechtigung), alControls)
 
 
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtBeeintraechtigung.DataTable, eComboDatasetTyp.Beeinträchtigung)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtBeeintraechtigung.DataTable, eComboDatasetTyp.Gebiete_Beeintraechtigung)
             End If
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBeeintraechtigung.DataTable, eComboDatasetTyp.Beeinträchtigung, sValue) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtBeeintraechtigung.DataTable, eComboDatasetTyp.Beeinträchtigung, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBeeintraechtigung.DataTable, eComboDatasetTyp.Gebiete_Beeintraechtigung, sValue) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtBeeintraechtigung.DataTable, eComboDatasetTyp.Gebiete_Beeintraechtigung, sValue)
             End If
 
             txtBeeintraechtigung.Value = sValue
@@ -929,22 +929,22 @@ Partial Public Class frmEditOrt
             If (txtIDArtFFHBFN.DataTable Is Nothing) Then
 
                 alControls.Clear()
-                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.FFHBfNArtID))
+                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.FFHArten))
                 With txtIDArtFFHBFN
-                    .Type = Standard.Controls.FilterTextBox.eType.Long
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.FFHBfNArtID), _
-                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.FFHBfNArtID), _
-                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.FFHBfNArtID), alControls)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.FFHArten), _
+                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.FFHArten), _
+                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.FFHArten), alControls)
 
 
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtIDArtFFHBFN.DataTable, eComboDatasetTyp.FFHBfNArtID)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtIDArtFFHBFN.DataTable, eComboDatasetTyp.FFHArten)
             End If
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtIDArtFFHBFN.DataTable, eComboDatasetTyp.FFHBfNArtID, sValue) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtIDArtFFHBFN.DataTable, eComboDatasetTyp.FFHBfNArtID, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtIDArtFFHBFN.DataTable, eComboDatasetTyp.FFHArten, sValue) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtIDArtFFHBFN.DataTable, eComboDatasetTyp.FFHArten, sValue)
             End If
 
             txtIDArtFFHBFN.Value = sValue
@@ -964,22 +964,22 @@ Partial Public Class frmEditOrt
             If (txtIDLRTFFHBFN.DataTable Is Nothing) Then
 
                 alControls.Clear()
-                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.FFHBnANatürlicherLRT))
+                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.FFHLRT))
                 With txtIDLRTFFHBFN
-                    .Type = Standard.Controls.FilterTextBox.eType.Long
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.FFHBnANatürlicherLRT), _
-                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.FFHBnANatürlicherLRT), _
-                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.FFHBnANatürlicherLRT), alControls)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.FFHLRT), _
+                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.FFHLRT), _
+                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.FFHLRT), alControls)
 
 
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtIDLRTFFHBFN.DataTable, eComboDatasetTyp.FFHBnANatürlicherLRT)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtIDLRTFFHBFN.DataTable, eComboDatasetTyp.FFHLRT)
             End If
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtIDLRTFFHBFN.DataTable, eComboDatasetTyp.FFHBnANatürlicherLRT, sValue) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtIDLRTFFHBFN.DataTable, eComboDatasetTyp.FFHBnANatürlicherLRT, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtIDLRTFFHBFN.DataTable, eComboDatasetTyp.FFHLRT, sValue) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtIDLRTFFHBFN.DataTable, eComboDatasetTyp.FFHLRT, sValue)
             End If
 
             txtIDLRTFFHBFN.Value = sValue
@@ -999,22 +999,22 @@ Partial Public Class frmEditOrt
             If (txtBundesmonitoring.DataTable Is Nothing) Then
 
                 alControls.Clear()
-                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.FFHBMTANGBNatürlicherArt))
+                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.JaNein))
                 With txtBundesmonitoring
-                    .Type = Standard.Controls.FilterTextBox.eType.Long
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.FFHBMTANGBNatürlicherArt), _
-                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.FFHBMTANGBNatürlicherArt), _
-                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.FFHBMTANGBNatürlicherArt), alControls)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.JaNein), _
+                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.JaNein), _
+                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.JaNein), alControls)
 
 
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtBundesmonitoring.DataTable, eComboDatasetTyp.FFHBMTANGBNatürlicherArt)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtBundesmonitoring.DataTable, eComboDatasetTyp.JaNein)
             End If
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBundesmonitoring.DataTable, eComboDatasetTyp.FFHBMTANGBNatürlicherArt, sValue) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtBundesmonitoring.DataTable, eComboDatasetTyp.FFHBMTANGBNatürlicherArt, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBundesmonitoring.DataTable, eComboDatasetTyp.JaNein, sValue) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtBundesmonitoring.DataTable, eComboDatasetTyp.JaNein, sValue)
             End If
 
             txtBundesmonitoring.Value = sValue
@@ -1034,22 +1034,22 @@ Partial Public Class frmEditOrt
             If (txtLandesmonitoring.DataTable Is Nothing) Then
 
                 alControls.Clear()
-                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.FFHCVMTANGBNatürlicherArt))
+                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.JaNein))
                 With txtLandesmonitoring
-                    .Type = Standard.Controls.FilterTextBox.eType.Long
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.FFHCVMTANGBNatürlicherArt), _
-                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.FFHCVMTANGBNatürlicherArt), _
-                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.FFHCVMTANGBNatürlicherArt), alControls)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.JaNein), _
+                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.JaNein), _
+                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.JaNein), alControls)
 
 
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtLandesmonitoring.DataTable, eComboDatasetTyp.FFHCVMTANGBNatürlicherArt)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtLandesmonitoring.DataTable, eComboDatasetTyp.JaNein)
             End If
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtLandesmonitoring.DataTable, eComboDatasetTyp.FFHCVMTANGBNatürlicherArt, sValue) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtLandesmonitoring.DataTable, eComboDatasetTyp.FFHCVMTANGBNatürlicherArt, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtLandesmonitoring.DataTable, eComboDatasetTyp.JaNein, sValue) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtLandesmonitoring.DataTable, eComboDatasetTyp.JaNein, sValue)
             End If
 
             txtLandesmonitoring.Value = sValue
@@ -1069,23 +1069,23 @@ Partial Public Class frmEditOrt
             If (txtErloschen.DataTable Is Nothing) Then
 
                 alControls.Clear()
-                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.FFHCvmtangbninrecoveryprogramme))
+                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.JaNein))
                 With txtErloschen
-                    .Type = Standard.Controls.FilterTextBox.eType.Long
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
 
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.FFHCvmtangbninrecoveryprogramme), _
-                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.FFHCvmtangbninrecoveryprogramme), _
-                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.FFHCvmtangbninrecoveryprogramme), alControls)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.JaNein), _
+                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.JaNein), _
+                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.JaNein), alControls)
 
 
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtErloschen.DataTable, eComboDatasetTyp.FFHCvmtangbninrecoveryprogramme)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtErloschen.DataTable, eComboDatasetTyp.JaNein)
             End If
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtErloschen.DataTable, eComboDatasetTyp.FFHCvmtangbninrecoveryprogramme, sValue) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtErloschen.DataTable, eComboDatasetTyp.FFHCvmtangbninrecoveryprogramme, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtErloschen.DataTable, eComboDatasetTyp.JaNein, sValue) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtErloschen.DataTable, eComboDatasetTyp.JaNein, sValue)
             End If
 
             txtErloschen.Value = sValue
@@ -1105,23 +1105,23 @@ Partial Public Class frmEditOrt
             If (txtVerlustgruende.DataTable Is Nothing) Then
 
                 alControls.Clear()
-                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.FFHCvmtangbninrecoveryprogrammeextinctionreason))
+                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Gebiete_Verlustgruende))
                 With txtVerlustgruende
-                    .Type = Standard.Controls.FilterTextBox.eType.Long
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
 
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.FFHCvmtangbninrecoveryprogrammeextinctionreason), _
-                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.FFHCvmtangbninrecoveryprogrammeextinctionreason), _
-                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.FFHCvmtangbninrecoveryprogrammeextinctionreason), alControls)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Gebiete_Verlustgruende), _
+                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Gebiete_Verlustgruende), _
+                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Gebiete_Verlustgruende), alControls)
 
 
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtVerlustgruende.DataTable, eComboDatasetTyp.FFHCvmtangbninrecoveryprogrammeextinctionreason)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtVerlustgruende.DataTable, eComboDatasetTyp.Gebiete_Verlustgruende)
             End If
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtVerlustgruende.DataTable, eComboDatasetTyp.FFHCvmtangbninrecoveryprogrammeextinctionreason, sValue) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtVerlustgruende.DataTable, eComboDatasetTyp.FFHCvmtangbninrecoveryprogrammeextinctionreason, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtVerlustgruende.DataTable, eComboDatasetTyp.Gebiete_Verlustgruende, sValue) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtVerlustgruende.DataTable, eComboDatasetTyp.Gebiete_Verlustgruende, sValue)
             End If
 
             txtVerlustgruende.Value = sValue
@@ -1141,23 +1141,23 @@ Partial Public Class frmEditOrt
             If (txtLageFFHGebiet.DataTable Is Nothing) Then
 
                 alControls.Clear()
-                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.FFHCategoryOverlap))
+                alControls.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.LageImFFHGebiet))
                 With txtLageFFHGebiet
-                    .Type = Standard.Controls.FilterTextBox.eType.Long
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
 
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.FFHCategoryOverlap), _
-                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.FFHCategoryOverlap), _
-                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.FFHCategoryOverlap), alControls)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.LageImFFHGebiet), _
+                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.LageImFFHGebiet), _
+                                  _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.LageImFFHGebiet), alControls)
 
 
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtLageFFHGebiet.DataTable, eComboDatasetTyp.FFHCategoryOverlap)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtLageFFHGebiet.DataTable, eComboDatasetTyp.LageImFFHGebiet)
             End If
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtLageFFHGebiet.DataTable, eComboDatasetTyp.FFHCategoryOverlap, sValue) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtLageFFHGebiet.DataTable, eComboDatasetTyp.FFHCategoryOverlap, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtLageFFHGebiet.DataTable, eComboDatasetTyp.LageImFFHGebiet, sValue) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtLageFFHGebiet.DataTable, eComboDatasetTyp.LageImFFHGebiet, sValue)
             End If
 
             txtLageFFHGebiet.Value = sValue

@@ -493,7 +493,7 @@ Partial Class frmEditOrt
         Me.txtMonitoringProjekt.ButtonTabStop = False
         Me.txtMonitoringProjekt.ButtonToolTip = "ID_Ort FFH-BfN erzeugen"
         Me.txtMonitoringProjekt.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtMonitoringProjekt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckListItems
+        Me.txtMonitoringProjekt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtMonitoringProjekt.ContextMenuInt = Nothing
         Me.txtMonitoringProjekt.DisplayMember = ""
         Me.txtMonitoringProjekt.DisplayText = ""
@@ -542,7 +542,7 @@ Partial Class frmEditOrt
         Me.txtMonitoringProjekt.TextColor = System.Drawing.Color.Black
         Me.txtMonitoringProjekt.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtMonitoringProjekt.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtMonitoringProjekt.Type = NORNERIO.Standard.Controls.Eingabe.eType.bas_AutoCompletionEingabe
+        Me.txtMonitoringProjekt.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.txtMonitoringProjekt.Value = ""
         Me.txtMonitoringProjekt.ValueMember = ""
         '
@@ -577,7 +577,7 @@ Partial Class frmEditOrt
         Me.txtLagebeschreibungFFH.ButtonTabStop = False
         Me.txtLagebeschreibungFFH.ButtonToolTip = "ID_Ort FFH-BfN erzeugen"
         Me.txtLagebeschreibungFFH.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtLagebeschreibungFFH.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckListItems
+        Me.txtLagebeschreibungFFH.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtLagebeschreibungFFH.ContextMenuInt = Nothing
         Me.txtLagebeschreibungFFH.DisplayMember = ""
         Me.txtLagebeschreibungFFH.DisplayText = ""
@@ -626,7 +626,7 @@ Partial Class frmEditOrt
         Me.txtLagebeschreibungFFH.TextColor = System.Drawing.Color.Black
         Me.txtLagebeschreibungFFH.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtLagebeschreibungFFH.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtLagebeschreibungFFH.Type = NORNERIO.Standard.Controls.Eingabe.eType.bas_AutoCompletionEingabe
+        Me.txtLagebeschreibungFFH.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.txtLagebeschreibungFFH.Value = ""
         Me.txtLagebeschreibungFFH.ValueMember = ""
         '
@@ -652,7 +652,7 @@ Partial Class frmEditOrt
         Me.txtFlaechengroesseUF.ButtonTabStop = False
         Me.txtFlaechengroesseUF.ButtonToolTip = "Flächengröße aus Geometrie ermitteln"
         Me.txtFlaechengroesseUF.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtFlaechengroesseUF.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckListItems
+        Me.txtFlaechengroesseUF.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtFlaechengroesseUF.ContextMenuInt = Nothing
         Me.txtFlaechengroesseUF.DisplayMember = ""
         Me.txtFlaechengroesseUF.DisplayText = ""
@@ -701,7 +701,7 @@ Partial Class frmEditOrt
         Me.txtFlaechengroesseUF.TextColor = System.Drawing.Color.Black
         Me.txtFlaechengroesseUF.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtFlaechengroesseUF.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtFlaechengroesseUF.Type = NORNERIO.Standard.Controls.Eingabe.eType.bas_AutoCompletionEingabe
+        Me.txtFlaechengroesseUF.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.txtFlaechengroesseUF.Value = ""
         Me.txtFlaechengroesseUF.ValueMember = ""
         '
@@ -718,7 +718,7 @@ Partial Class frmEditOrt
         Me.txtFlaechengroesse.ButtonTabStop = False
         Me.txtFlaechengroesse.ButtonToolTip = "Flächengröße aus Geometrie ermitteln"
         Me.txtFlaechengroesse.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtFlaechengroesse.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckListItems
+        Me.txtFlaechengroesse.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtFlaechengroesse.ContextMenuInt = Nothing
         Me.txtFlaechengroesse.DisplayMember = ""
         Me.txtFlaechengroesse.DisplayText = ""
@@ -767,7 +767,7 @@ Partial Class frmEditOrt
         Me.txtFlaechengroesse.TextColor = System.Drawing.Color.Black
         Me.txtFlaechengroesse.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtFlaechengroesse.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtFlaechengroesse.Type = NORNERIO.Standard.Controls.Eingabe.eType.bas_AutoCompletionEingabe
+        Me.txtFlaechengroesse.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.txtFlaechengroesse.Value = ""
         Me.txtFlaechengroesse.ValueMember = ""
         '
@@ -802,7 +802,7 @@ Partial Class frmEditOrt
         Me.txtKennungUrsprungsflaeche.ButtonTabStop = False
         Me.txtKennungUrsprungsflaeche.ButtonToolTip = "Zusammenlegungsfläche auswählen"
         Me.txtKennungUrsprungsflaeche.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtKennungUrsprungsflaeche.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckListItems
+        Me.txtKennungUrsprungsflaeche.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtKennungUrsprungsflaeche.ContextMenuInt = Nothing
         Me.txtKennungUrsprungsflaeche.DisplayMember = ""
         Me.txtKennungUrsprungsflaeche.DisplayText = ""

@@ -18,7 +18,7 @@ Imports ComponentFactory.Krypton.Navigator
 
 <Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public Class frmEditOrt
-    Inherits Krypton.Toolkit.KryptonForm
+    Inherits ComponentFactory.Krypton.Toolkit.KryptonForm
 
     'Wird vom Windows Form-Designer benötigt.
     Private components As System.ComponentModel.IContainer
@@ -26,8 +26,8 @@ Partial Public Class frmEditOrt
     Friend WithEvents TableLayoutPanel2 As TableLayoutPanel
     Friend WithEvents TableLayoutPanel1 As TableLayoutPanel
     Friend WithEvents TableLayoutPanel3 As TableLayoutPanel
-    Friend WithEvents chkFFHZeitraum7 As Krypton.Toolkit.KryptonCheckBox
-    Friend WithEvents lstBereich As Krypton.Toolkit.KryptonListBox
+    Friend WithEvents chkFFHZeitraum7 As ComponentFactory.Krypton.Toolkit.KryptonCheckBox
+    Friend WithEvents lstBereich As ComponentFactory.Krypton.Toolkit.KryptonListBox
 
 #Region "attributes"
 
@@ -54,10 +54,10 @@ Partial Public Class frmEditOrt
     Private _DialogResult As DialogResult
 
     ''' <summary>
-    ''' The GUID fields and _CanEditText start as Nothing, not as an empty string, so a test for a
-    ''' missing value has to accept Nothing.
+    ''' _GUID_Ort starts as an empty string (the site is read before a GUID is set); the other GUID
+    ''' fields and _CanEditText start as Nothing, so a test for a missing value has to accept Nothing.
     ''' </summary>
-    Private _GUID_Ort As String
+    Private _GUID_Ort As String = ""
     Private _GUID_Parent As String
     Private _GUID_Ort_Copy As String
     Private _CanEditText As String
@@ -96,12 +96,12 @@ Partial Public Class frmEditOrt
     ''' new ContextMenuStrip assigned to one of these fields is wired to the same handlers
     ''' automatically.
     ''' </summary>
-    Private WithEvents _ContextMenu_Datum_Ab As ContextMenuStrip
-    Private WithEvents _ContextMenu_Datum_Bis As ContextMenuStrip
-    Private WithEvents _ContextMenu_Datum_Habitat As ContextMenuStrip
-    Private WithEvents _ContextMenu_Datum_Ersatzzeitpunkt As ContextMenuStrip
-    Private WithEvents _ContextMenu_Datum_Verlustzeitpunkt As ContextMenuStrip
-    Private WithEvents _ContextMenu_Art_Habitat As ContextMenuStrip
+    Private WithEvents _ContextMenu_Datum_Ab As New ContextMenuStrip
+    Private WithEvents _ContextMenu_Datum_Bis As New ContextMenuStrip
+    Private WithEvents _ContextMenu_Datum_Habitat As New ContextMenuStrip
+    Private WithEvents _ContextMenu_Datum_Ersatzzeitpunkt As New ContextMenuStrip
+    Private WithEvents _ContextMenu_Datum_Verlustzeitpunkt As New ContextMenuStrip
+    Private WithEvents _ContextMenu_Art_Habitat As New ContextMenuStrip
 
     'Ribbon
     Private _btnHoeheErmitteln As KryptonRibbonGroupButton

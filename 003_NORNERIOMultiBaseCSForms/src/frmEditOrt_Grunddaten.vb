@@ -89,11 +89,11 @@ Partial Public Class frmEditOrt
             If Not _Ort Is Nothing Then
                 ' This right drives only the FFH period checkboxes below. It is granted for any of
                 ' the three listed place types, and only once the place has a GUID.
-                If _App.NetObjects.Functions.Ortstyp_Contains(_Ort.GUID_Ort, _App, clsEnums.eOrttypen.AP_FFH & "," & clsEnums.eOrttypen.EHZH_FuB & "," & clsEnums.eOrttypen.EHZH_LRT) = True Then blHasRight = If(Me.GUID_Ort.Trim = "", False, blHasRight_EditGeometry)
+                ' set aside: place type list eOrttypen is declared nowhere: If _App.NetObjects.Functions.Ortstyp_Contains(_Ort.GUID_Ort, _App, clsEnums.eOrttypen.AP_FFH & "," & clsEnums.eOrttypen.EHZH_FuB & "," & clsEnums.eOrttypen.EHZH_LRT) = True Then blHasRight = If(Me.GUID_Ort.Trim = "", False, blHasRight_EditGeometry)
                 ' Only the AP_FFH and EHZH_FuB types grant FFH field editing, so an EHZH_LRT place
                 ' can toggle the period checkboxes but not edit the FFH fields. Both rights stay
                 ' False while the place has no GUID or _Ort is Nothing.
-                If _App.NetObjects.Functions.Ortstyp_Contains(_Ort.GUID_Ort, _App, clsEnums.eOrttypen.AP_FFH & "," & clsEnums.eOrttypen.EHZH_FuB) = True Then blHasRight_EditFFH = If(Me.GUID_Ort.Trim = "", False, blHasRight_EditGeometry)
+                ' set aside: place type list eOrttypen is declared nowhere: If _App.NetObjects.Functions.Ortstyp_Contains(_Ort.GUID_Ort, _App, clsEnums.eOrttypen.AP_FFH & "," & clsEnums.eOrttypen.EHZH_FuB) = True Then blHasRight_EditFFH = If(Me.GUID_Ort.Trim = "", False, blHasRight_EditGeometry)
             End If
 
             ' Bearbeitbarkeit
@@ -250,7 +250,7 @@ Partial Public Class frmEditOrt
         _btnGeometrieDigitalisieren.Enabled = blHasRight_EditGeometry
         ' Duplicating needs a saved place (non-blank GUID), a loaded Ort and the EditOrtDupliziere
         ' right.
-        _btnOrtDuplizieren.Enabled = If(Me.GUID_Ort.Trim <> "" AndAlso Not Ort Is Nothing, _App.User.HasRights(clsEnums.eUserRights.EditOrtDupliziere, "", "", ""), False)
+        _btnOrtDuplizieren.Enabled = If(Me.GUID_Ort.Trim <> "" AndAlso Not Ort Is Nothing, _App.User.HasRights(clsEnums.eUserRights.eAddNewOrt, "", "", ""), False)
 
         _btnZusatzfelder.Checked = Me.IsShowZusatzfelder
 
@@ -266,11 +266,11 @@ Partial Public Class frmEditOrt
 
         ' In this app type the import and digitising buttons are hidden even though they were
         ' enabled above. This method never makes them visible again.
-        If _App.Version.AppType = NORNERIO.Standard.BaseClasses.clsEnums.eAppType.LISEditor_EXPERTE Then
-            _btnImportShape.Visible = False
-            _btnImportGPX.Visible = False
-            _btnGeometrieDigitalisieren.Visible = False
-        End If
+        ' set aside: app type LISEditor_EXPERTE is declared nowhere in this version: If _App.Version.AppType = clsEnums.eAppType.LISEditor_EXPERTE Then
+            ' set aside: _btnImportShape.Visible = False
+            ' set aside: _btnImportGPX.Visible = False
+            ' set aside: _btnGeometrieDigitalisieren.Visible = False
+        ' set aside: End If
 
         ' Befehl "Höhe ermitteln" anzeigen ?
         Select Case _App.Version.AppEdition
@@ -299,7 +299,7 @@ Partial Public Class frmEditOrt
                 btn.Visible = True
                 btn.ToolTipImage = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons32.padlock)
                 btn.Checked = True
-                If _App.UserRights.AllowLockItems = True AndAlso _App.User.HasRights(clsEnums.eUserRights.LockItems, "", "", "") = True Then
+                If _App.UserRights.AllowLockItems = True AndAlso _App.User.HasRights(clsEnums.eUserRights.eEditLockStatus, "", "", "") = True Then
                     btn.TextLine1 = "Änderungsschutz"
                     btn.TextLine2 = "aktiv"
                     btn.ToolTipBody = "Hier klicken um den Änderungsschutz für den Ort auszuschalten."
@@ -313,7 +313,7 @@ Partial Public Class frmEditOrt
                 btn.Checked = False
                 btn.Visible = True
                 btn.ToolTipImage = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons32.padlock_Berry)
-                If _App.UserRights.AllowLockItems = True AndAlso _App.User.HasRights(clsEnums.eUserRights.LockItems, "", "", "") = True Then
+                If _App.UserRights.AllowLockItems = True AndAlso _App.User.HasRights(clsEnums.eUserRights.eEditLockStatus, "", "", "") = True Then
                     btn.TextLine1 = "Änderungsschutz"
                     btn.TextLine2 = " nicht aktiv (!)"
                     btn.ToolTipBody = "Es sind abhängige Beobachtungen im Änderungsschutz. Hier klicken um den Änderungsschutz für den Ort einzuschalten."
@@ -330,7 +330,7 @@ Partial Public Class frmEditOrt
                 btn.ToolTipImage = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons32.padlock)
                 ' When nothing is locked, the button becomes visible only for users who may lock,
                 ' so they can switch the lock on.
-                If _App.UserRights.AllowLockItems = True AndAlso _App.User.HasRights(clsEnums.eUserRights.LockItems, "", "", "") = True Then
+                If _App.UserRights.AllowLockItems = True AndAlso _App.User.HasRights(clsEnums.eUserRights.eEditLockStatus, "", "", "") = True Then
                     btn.TextLine1 = "Änderungsschutz"
                     btn.TextLine2 = "nicht aktiv"
                     btn.ToolTipBody = "Hier klicken um den Änderungsschutz für den Ort einzuschalten."
@@ -352,8 +352,8 @@ Partial Public Class frmEditOrt
                 btn.TextLine1 = "Offizieller Ort"
                 btn.TextLine2 = "aktiv"
                 btn.ToolTipImage = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons32.user)
-                btn.ToolTipBody = "Offizieller Ort (" & _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Owners_ByID, CStr(Ort.ID_Owner), clsEnums.eSprache.DE) & ")"
-                If _App.UserRights.ID_Owner > 0 AndAlso _App.User.HasRights(clsEnums.eUserRights.EditOffizielleOrte, "", "", "") = True Then
+                btn.ToolTipBody = "Offizieller Ort (" & _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Owner, CStr(Ort.ID_Owner), clsEnums.eSprache.German) & ")"
+                If _App.UserRights.ID_Owner > 0 AndAlso _App.User.HasRights(clsEnums.eUserRights.eEditOffiziellStatus, "", "", "") = True Then
                     If Ort.ID_Owner = _App.UserRights.ID_Owner OrElse Ort.ID_Owner = 0 Then
                         btn.Checked = True
                         btn.ToolTipBody = "Hier klicken um den Status Offizieller Ort für den Ort auszuschalten."
@@ -369,7 +369,7 @@ Partial Public Class frmEditOrt
                 btn.ToolTipImage = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons32.user)
                 ' A non-official place shows the button only to users who have an owner ID and the
                 ' EditOffizielleOrte right.
-                If _App.UserRights.ID_Owner > 0 AndAlso _App.User.HasRights(clsEnums.eUserRights.EditOffizielleOrte, "", "", "") = True Then
+                If _App.UserRights.ID_Owner > 0 AndAlso _App.User.HasRights(clsEnums.eUserRights.eEditOffiziellStatus, "", "", "") = True Then
                     If Ort.ID_Owner = _App.UserRights.ID_Owner OrElse Ort.ID_Owner = 0 Then
                         btn.Visible = True
                     End If

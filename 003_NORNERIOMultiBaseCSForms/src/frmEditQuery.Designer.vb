@@ -132,11 +132,11 @@ Partial Class frmEditQuery
         Me.cboSuchwert.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboSuchwert.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboSuchwert.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboSuchwert.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.cboSuchwert.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboSuchwert.ButtonTabStop = False
         Me.cboSuchwert.ButtonToolTip = ""
         Me.cboSuchwert.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboSuchwert.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Str_SplitBy_NewLine
+        Me.cboSuchwert.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboSuchwert.ContextMenuInt = Nothing
         Me.cboSuchwert.DisplayMember = ""
         Me.cboSuchwert.DisplayText = ""
@@ -176,7 +176,7 @@ Partial Class frmEditQuery
         Me.cboSuchwert.TextBackColor = System.Drawing.Color.White
         Me.cboSuchwert.TextColor = System.Drawing.Color.Black
         Me.cboSuchwert.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboSuchwert.Type = NORNERIO.Standard.Controls.Eingabe.eType.Fester_Wahrheitswert
+        Me.cboSuchwert.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboSuchwert.Value = ""
         Me.cboSuchwert.ValueMember = ""
         '
@@ -186,7 +186,7 @@ Partial Class frmEditQuery
         Me.txtSuchwert.ButtonToolTip = ""
         Me.txtSuchwert.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtSuchwert.DataTable = Nothing
-        Me.txtSuchwert.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.UseSearchColumns
+        Me.txtSuchwert.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtSuchwert.DisplayMember = ""
         Me.txtSuchwert.ExcludeSearchColumns = CType(resources.GetObject("txtSuchwert.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtSuchwert.IsButtonEnabled = True
@@ -225,7 +225,7 @@ Partial Class frmEditQuery
         Me.txtSuchwert.TextActiveBackColor = System.Drawing.Color.White
         Me.txtSuchwert.TextBackColor = System.Drawing.Color.White
         Me.txtSuchwert.Ticks = CType(0, Long)
-        Me.txtSuchwert.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Textbox
+        Me.txtSuchwert.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Entry
         Me.txtSuchwert.Value = ""
         Me.txtSuchwert.ValueMember = ""
         Me.txtSuchwert.VisibleColumns = CType(resources.GetObject("txtSuchwert.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -259,11 +259,11 @@ Partial Class frmEditQuery
         Me.cboRelation.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboRelation.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboRelation.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboRelation.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.cboRelation.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboRelation.ButtonTabStop = False
         Me.cboRelation.ButtonToolTip = ""
         Me.cboRelation.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboRelation.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Str_SplitBy_NewLine
+        Me.cboRelation.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboRelation.ContextMenuInt = Nothing
         Me.cboRelation.DisplayMember = ""
         Me.cboRelation.DisplayText = ""
@@ -303,7 +303,7 @@ Partial Class frmEditQuery
         Me.cboRelation.TextBackColor = System.Drawing.Color.White
         Me.cboRelation.TextColor = System.Drawing.Color.Black
         Me.cboRelation.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboRelation.Type = NORNERIO.Standard.Controls.Eingabe.eType.Fester_Wahrheitswert
+        Me.cboRelation.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboRelation.Value = ""
         Me.cboRelation.ValueMember = ""
         '

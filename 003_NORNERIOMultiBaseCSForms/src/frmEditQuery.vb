@@ -195,7 +195,7 @@ Public Class frmEditQuery
           Select Case FilterType
             ' Location details are looked up by ID_Field in tblGeometrieDetails, so a field
             ' without an ID cannot form a condition.
-            Case BaseClasses.clsFilterFields.eFilterType.Filter_Standort
+            Case BaseClasses.clsFilterFields.eFilterType.Orte_Details
               If SelectedFilterField Is Nothing Then Return False
               If SelectedFilterField.ID_Field = 0 Then Return False
           End Select
@@ -214,37 +214,37 @@ Public Class frmEditQuery
           Return ""
         Else
           Select Case SelectedFilterField.DataType
-            Case eDataType.BooleanValue
+            Case eDataType.eBoolean
               Return cboSuchwert.Value
-            Case eDataType.Int32
+            Case eDataType.eInteger
               ' Decimal commas become dots for SQL. Input "3,5" gives "3.5".
               Return cboSuchwert.Value.Replace(",", ".")
-            Case eDataType.DoubleValue
+            Case eDataType.eDouble
               Return cboSuchwert.Value.Replace(",", ".")
-            Case eDataType.TableRefValue
+            Case eDataType.eAuswahlID
               Return txtSuchwert.Value.Replace(",", ".")
-            Case eDataType.TableRefValue_String
+            Case eDataType.eAuswahlText
               ' "O'Brien" with wildcard or "enthält" gives '%O''Brien%'. Without either it gives
               ' 'O''Brien'.
               If chkWildcard.Checked Or Relation = "*" Then
                 Return "'%" & txtSuchwert.Value.Replace("'", "''") & "%'"
               End If
               Return "'" & txtSuchwert.Value.Replace("'", "''") & "'"
-            Case eDataType.TableRefValue_GUID
+            Case eDataType.eAuswahlGUID
               ' The GUID literal is produced by FormatGUID for the open connection, so its form
               ' follows the DBMS.
               Return NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(txtSuchwert.Value, _App.Database.OLEDBConnection, ",", True)
-            Case eDataType.DateValue
+            Case eDataType.eDate
               ' An unparseable date falls through to the final "". CheckEmptyValue relies on this
               ' to tell an invalid date from an empty one.
               If IsDate(cboSuchwert.Value) Then
                 Return cboSuchwert.Value
               End If
-            Case eDataType.DateBetween
+            Case eDataType.eBetweenDate
               Return cboSuchwert.Value
-            Case eDataType.NumberBetween
+            Case eDataType.eBetweenInteger
               Return cboSuchwert.Value
-            Case eDataType.GUID_Std
+            Case eDataType.eGUID
               ' Quotes and braces the user may type are removed first, so FormatGUID always
               ' receives the bare GUID.
               Return NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(cboSuchwert.Value.Replace("'", "").Replace("{", "").Replace("}", "").Trim, _App.Database.OLEDBConnection, ",", True)
@@ -268,32 +268,32 @@ Public Class frmEditQuery
           Return ""
         Else
           Select Case SelectedFilterField.DataType
-            Case eDataType.BooleanValue
+            Case eDataType.eBoolean
               Return cboSuchwert.DisplayText
-            Case eDataType.Int32
+            Case eDataType.eInteger
               ' A non-numeric entry falls through to "", so no invalid number is shown as the
               ' text.
               If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(cboSuchwert.Value) Then
                 Return cboSuchwert.Value
               End If
-            Case eDataType.DoubleValue
+            Case eDataType.eDouble
               If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(cboSuchwert.Value) Then
                 Return cboSuchwert.Value
               End If
-            Case eDataType.TableRefValue
+            Case eDataType.eAuswahlID
               Return txtSuchwert.Text
-            Case eDataType.TableRefValue_String
+            Case eDataType.eAuswahlText
               Return txtSuchwert.Text
-            Case eDataType.TableRefValue_GUID
+            Case eDataType.eAuswahlGUID
               Return txtSuchwert.Text
-            Case eDataType.DateValue
+            Case eDataType.eDate
               If IsDate(cboSuchwert.Value) Then
                 ' Dates are normalised to dd.MM.yyyy, whatever format was typed.
                 Return CDate(cboSuchwert.Value).ToString("dd.MM.yyyy")
               End If
-            Case eDataType.DateBetween
+            Case eDataType.eBetweenDate
               Return cboSuchwert.Value
-            Case eDataType.NumberBetween
+            Case eDataType.eBetweenInteger
               Return cboSuchwert.Value
             Case Else
               If chkWildcard.Checked Or Relation = "*" Then
@@ -315,25 +315,25 @@ Public Class frmEditQuery
           Return ""
         Else
           Select Case SelectedFilterField.DataType
-            Case eDataType.BooleanValue
+            Case eDataType.eBoolean
               Return cboSuchwert.Value
-            Case eDataType.Int32
+            Case eDataType.eInteger
               Return cboSuchwert.Value
-            Case eDataType.DoubleValue
+            Case eDataType.eDouble
               Return cboSuchwert.Value
-            Case eDataType.TableRefValue
+            Case eDataType.eAuswahlID
               Return txtSuchwert.Value
-            Case eDataType.TableRefValue_String
+            Case eDataType.eAuswahlText
               Return txtSuchwert.Value
-            Case eDataType.TableRefValue_GUID
+            Case eDataType.eAuswahlGUID
               Return NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(txtSuchwert.Value, _App.Database.OLEDBConnection, ",", True)
-            Case eDataType.DateValue
+            Case eDataType.eDate
               If IsDate(cboSuchwert.Value) Then
                 Return CDate(cboSuchwert.Value).ToString("dd.MM.yyyy")
               End If
-            Case eDataType.DateBetween
+            Case eDataType.eBetweenDate
               Return cboSuchwert.Value
-            Case eDataType.NumberBetween
+            Case eDataType.eBetweenInteger
               Return cboSuchwert.Value
             Case Else
               Return cboSuchwert.Value
@@ -395,22 +395,22 @@ Public Class frmEditQuery
       End With
 
       Select Case FilterType
-        Case BaseClasses.clsFilterFields.eFilterType.Filter_Standort : KryptonHeader.Values.Heading = "Nach Ortsdetails filtern"
-        Case BaseClasses.clsFilterFields.eFilterType.Filter_Ort : KryptonHeader.Values.Heading = "Nach Ortsdaten filtern"
-        Case BaseClasses.clsFilterFields.eFilterType.Filter_Ortstyp : KryptonHeader.Values.Heading = "Nach Ortstypen filtern"
-        Case BaseClasses.clsFilterFields.eFilterType.Filter_Daten : KryptonHeader.Values.Heading = "Nach Beobachtungsdaten filtern"
-        Case BaseClasses.clsFilterFields.eFilterType.Filter_Details : KryptonHeader.Values.Heading = "Nach Zusatzfeldern filtern"
-        Case BaseClasses.clsFilterFields.eFilterType.Filter_Monitoring : KryptonHeader.Values.Heading = "Nach Monitoringdaten filtern"
-        Case BaseClasses.clsFilterFields.eFilterType.Filter_Anzahl : KryptonHeader.Values.Heading = "Nach weiteren Anzahlfeldern filtern"
-        Case BaseClasses.clsFilterFields.eFilterType.Filter_Arten : KryptonHeader.Values.Heading = "Nach Artdaten filtern"
-        Case BaseClasses.clsFilterFields.eFilterType.Filter_Steckbrief : KryptonHeader.Values.Heading = "Nach Artensteckbriefdaten filtern"
-        Case BaseClasses.clsFilterFields.eFilterType.Filter_SteckbriefMemos : KryptonHeader.Values.Heading = "Nach Artensteckbriefdaten (Memo) filtern"
+        Case BaseClasses.clsFilterFields.eFilterType.Orte_Details : KryptonHeader.Values.Heading = "Nach Ortsdetails filtern"
+        Case BaseClasses.clsFilterFields.eFilterType.Orte_Standard : KryptonHeader.Values.Heading = "Nach Ortsdaten filtern"
+        Case BaseClasses.clsFilterFields.eFilterType.Orte_Ortstypen : KryptonHeader.Values.Heading = "Nach Ortstypen filtern"
+        Case BaseClasses.clsFilterFields.eFilterType.Beobachtungen_Standard : KryptonHeader.Values.Heading = "Nach Beobachtungsdaten filtern"
+        Case BaseClasses.clsFilterFields.eFilterType.Beobachtungen_Details : KryptonHeader.Values.Heading = "Nach Zusatzfeldern filtern"
+        Case BaseClasses.clsFilterFields.eFilterType.Beobachtungen_Monitoring_Daten : KryptonHeader.Values.Heading = "Nach Monitoringdaten filtern"
+        Case BaseClasses.clsFilterFields.eFilterType.Beobachtungen_Anzahlen : KryptonHeader.Values.Heading = "Nach weiteren Anzahlfeldern filtern"
+        Case BaseClasses.clsFilterFields.eFilterType.Arten_Standard : KryptonHeader.Values.Heading = "Nach Artdaten filtern"
+        Case BaseClasses.clsFilterFields.eFilterType.Arten_Steckbrief : KryptonHeader.Values.Heading = "Nach Artensteckbriefdaten filtern"
+        Case BaseClasses.clsFilterFields.eFilterType.Arten_Steckbrief_Memos : KryptonHeader.Values.Heading = "Nach Artensteckbriefdaten (Memo) filtern"
         ' The survey filter types keep the heading that was already shown.
-        Case BaseClasses.clsFilterFields.eFilterType.Filter_Aufnahme
-        Case BaseClasses.clsFilterFields.eFilterType.Filter_AufnahmeDetails
-        Case BaseClasses.clsFilterFields.eFilterType.Filter_AufnahmeSchutzgebiet
-        Case BaseClasses.clsFilterFields.eFilterType.Filter_AufnahmeArt
-        Case BaseClasses.clsFilterFields.eFilterType.Filter_AufnahmeArtDetails
+        Case BaseClasses.clsFilterFields.eFilterType.Aufnahme_Standard
+        Case BaseClasses.clsFilterFields.eFilterType.Aufnahme_Details
+        Case BaseClasses.clsFilterFields.eFilterType.Aufnahme_Schutzgebiet
+        Case BaseClasses.clsFilterFields.eFilterType.Aufnahme_Art
+        Case BaseClasses.clsFilterFields.eFilterType.Aufnahme_ArtDetails
       End Select
 
     End Sub
@@ -535,7 +535,7 @@ Public Class frmEditQuery
           TicksInterval = 1000
 
           With txtSuchwert
-            .Type = FilterTextBox.eType.Artbox
+            .Type = FilterTextBox.eType.DropDownList
             .IsOpenPopupIfNone = True
             .IsShowAllIfNone = True
             .IsClosePopupIfNone = True
@@ -571,9 +571,9 @@ Public Class frmEditQuery
 
         Else
           Select Case SelectedFilterField.DataType
-            Case eDataType.BooleanValue
+            Case eDataType.eBoolean
               With cboSuchwert
-                .Type = Eingabe.eType.Fester_Wahrheitswert
+                .Type = Eingabe.eType.DropDownList
                 .AllowedChars = ""
                 .Clear()
                 ' Yes/No is stored as 1/0, and GetQuery compares against "1".
@@ -593,7 +593,7 @@ Public Class frmEditQuery
                 cboRelation.Value = _QueryBuilderItem.Relation
               End If
 
-            Case eDataType.DateValue
+            Case eDataType.eDate
               With cboSuchwert
                 .Type = Eingabe.eType.Datum
                 .Value = ""
@@ -614,9 +614,9 @@ Public Class frmEditQuery
                 cboRelation.Value = _QueryBuilderItem.Relation
               End If
 
-            Case eDataType.Int32
+            Case eDataType.eInteger
               With cboSuchwert
-                .Type = Eingabe.eType.nur_Text
+                .Type = Eingabe.eType.Textbox
                 .AllowedChars = "0123456789"
                 .Value = ""
                 .Enabled = True
@@ -628,12 +628,12 @@ Public Class frmEditQuery
                 ' or Relation directly. The others compare with LIKE on text and support only "="
                 ' and "<>".
                 Select Case FilterType
-                  Case BaseClasses.clsFilterFields.eFilterType.Filter_Ort,
-                       BaseClasses.clsFilterFields.eFilterType.Filter_Daten,
-                       BaseClasses.clsFilterFields.eFilterType.Filter_Monitoring,
-                       BaseClasses.clsFilterFields.eFilterType.Filter_Anzahl,
-                       BaseClasses.clsFilterFields.eFilterType.Filter_Arten,
-                       BaseClasses.clsFilterFields.eFilterType.Filter_AufnahmeArt
+                  Case BaseClasses.clsFilterFields.eFilterType.Orte_Standard,
+                       BaseClasses.clsFilterFields.eFilterType.Beobachtungen_Standard,
+                       BaseClasses.clsFilterFields.eFilterType.Beobachtungen_Monitoring_Daten,
+                       BaseClasses.clsFilterFields.eFilterType.Beobachtungen_Anzahlen,
+                       BaseClasses.clsFilterFields.eFilterType.Arten_Standard,
+                       BaseClasses.clsFilterFields.eFilterType.Aufnahme_Art
                     .AddItem("<", "kleiner als")
                     .AddItem("<=", "kleiner/gleich")
                     .AddItem(">", "größer als")
@@ -647,9 +647,9 @@ Public Class frmEditQuery
                 cboRelation.Value = _QueryBuilderItem.Relation
               End If
 
-            Case eDataType.DoubleValue
+            Case eDataType.eDouble
               With cboSuchwert
-                .Type = Eingabe.eType.nur_Text
+                .Type = Eingabe.eType.Textbox
                 ' Comma and dot are both allowed. Suchwert later turns a comma into a dot.
                 .AllowedChars = "0123456789,."
                 .Value = ""
@@ -659,12 +659,12 @@ Public Class frmEditQuery
                 .AddItem("=", "gleich")
                 .AddItem("<>", "ungleich")
                 Select Case FilterType
-                  Case BaseClasses.clsFilterFields.eFilterType.Filter_Ort,
-                       BaseClasses.clsFilterFields.eFilterType.Filter_Daten,
-                       BaseClasses.clsFilterFields.eFilterType.Filter_Monitoring,
-                       BaseClasses.clsFilterFields.eFilterType.Filter_Anzahl,
-                       BaseClasses.clsFilterFields.eFilterType.Filter_Arten,
-                       BaseClasses.clsFilterFields.eFilterType.Filter_AufnahmeArt
+                  Case BaseClasses.clsFilterFields.eFilterType.Orte_Standard,
+                       BaseClasses.clsFilterFields.eFilterType.Beobachtungen_Standard,
+                       BaseClasses.clsFilterFields.eFilterType.Beobachtungen_Monitoring_Daten,
+                       BaseClasses.clsFilterFields.eFilterType.Beobachtungen_Anzahlen,
+                       BaseClasses.clsFilterFields.eFilterType.Arten_Standard,
+                       BaseClasses.clsFilterFields.eFilterType.Aufnahme_Art
                     .AddItem("<", "kleiner als")
                     .AddItem("<=", "kleiner/gleich")
                     .AddItem(">", "größer als")
@@ -678,13 +678,13 @@ Public Class frmEditQuery
                 cboRelation.Value = _QueryBuilderItem.Relation
               End If
 
-            Case eDataType.TableRefValue, eDataType.TableRefValue_GUID
+            Case eDataType.eAuswahlID, eDataType.eAuswahlGUID
 
               SpaltenAnzeigen = SelectedFilterField.VisibleColumns
               SpalteDisplay = SelectedFilterField.DisplayMember
 
               With txtSuchwert
-                .Type = FilterTextBox.eType.Artbox
+                .Type = FilterTextBox.eType.DropDownList
                 .IsOpenPopupIfNone = True
                 .IsShowAllIfNone = True
                 .IsClosePopupIfNone = True
@@ -723,13 +723,13 @@ Public Class frmEditQuery
               End Select
 
 
-            Case eDataType.TableRefValue_String
+            Case eDataType.eAuswahlText
 
               SpaltenAnzeigen = SelectedFilterField.VisibleColumns
               SpalteDisplay = SelectedFilterField.DisplayMember
 
               With txtSuchwert
-                .Type = FilterTextBox.eType.Textbox
+                .Type = FilterTextBox.eType.Entry
                 ' Free text input: the list does not pop up on its own, and typed text is used
                 ' even when it matches no entry.
                 .IsOpenPopupIfNone = False
@@ -764,9 +764,9 @@ Public Class frmEditQuery
                 chkSearchChildArten.Checked = _QueryBuilderItem.SearchChildArten
               End If
 
-            Case eDataType.MemoValue
+            Case eDataType.eMemo
               With cboSuchwert
-                .Type = Eingabe.eType.nur_Text
+                .Type = Eingabe.eType.Textbox
                 ' Memo fields allow longer search text than the 255 of the default case.
                 .MaxLength = 2000
                 .Value = ""
@@ -787,9 +787,9 @@ Public Class frmEditQuery
                 cboRelation.Value = _QueryBuilderItem.Relation
               End If
 
-            Case eDataType.DateBetween
+            Case eDataType.eBetweenDate
               With cboSuchwert
-                .Type = Eingabe.eType.nur_Text
+                .Type = Eingabe.eType.Textbox
                 .MaxLength = 255
                 ' Digits, dots and '-' allow a date range such as "1.5.-3.5."; BetweenValue1/2
                 ' split it at '-'.
@@ -809,9 +809,9 @@ Public Class frmEditQuery
                 cboRelation.Value = _QueryBuilderItem.Relation
               End If
 
-            Case eDataType.NumberBetween
+            Case eDataType.eBetweenInteger
               With cboSuchwert
-                .Type = Eingabe.eType.nur_Text
+                .Type = Eingabe.eType.Textbox
                 .MaxLength = 255
                 ' Only digits and '-' can be typed, so a range like "10-20" has two non-negative
                 ' integer bounds.
@@ -830,9 +830,9 @@ Public Class frmEditQuery
                 cboRelation.Value = _QueryBuilderItem.Relation
               End If
 
-            Case eDataType.GUID_Std
+            Case eDataType.eGUID
               With cboSuchwert
-                .Type = Eingabe.eType.nur_Text
+                .Type = Eingabe.eType.Textbox
                 .MaxLength = 40
                 .Value = ""
                 ' Braces and quotes may be typed. Suchwert and IsValueValid remove them before
@@ -856,9 +856,9 @@ Public Class frmEditQuery
 
             ' The field name alone is the condition, so no value is entered and the relation is a
             ' fixed "Ja".
-            Case eDataType.Logic_Constant
+            Case eDataType.eNoValue
               With cboSuchwert
-                .Type = Eingabe.eType.nur_Text
+                .Type = Eingabe.eType.Textbox
                 .Value = ""
                 .Enabled = False
               End With
@@ -871,7 +871,7 @@ Public Class frmEditQuery
 
             Case Else
               With cboSuchwert
-                .Type = Eingabe.eType.nur_Text
+                .Type = Eingabe.eType.Textbox
                 .MaxLength = 255
                 .Value = ""
                 .AllowedChars = ""
@@ -912,12 +912,12 @@ Public Class frmEditQuery
         Return False
       Else
         Select Case SelectedFilterField.DataType
-          Case eDataType.Int32, eDataType.DoubleValue
+          Case eDataType.eInteger, eDataType.eDouble
             If Suchwert.Trim = "" Then
               MessageBox.Show("Bitte geben Sie einen Suchwert an.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
               Return False
             End If
-          Case eDataType.DateValue
+          Case eDataType.eDate
             ' Empty input and an unparseable date get different messages. Suchwert returns "" in
             ' both cases, so the raw control value is checked first.
             If cboSuchwert.Value.Trim = "" Then
@@ -928,7 +928,7 @@ Public Class frmEditQuery
               MessageBox.Show("Bitte geben Sie ein gültiges Datum an.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
               Return False
             End If
-          Case eDataType.TableRefValue_String, eDataType.TableRefValue, eDataType.TableRefValue_GUID
+          Case eDataType.eAuswahlText, eDataType.eAuswahlID, eDataType.eAuswahlGUID
             ' For reference fields, empty or the text NULL counts as no selection. Answering Yes
             ' lets the search run with it.
             If Suchwert.Trim = "" Or Suchwert.Trim.ToUpper = "NULL" Then
@@ -936,23 +936,23 @@ Public Class frmEditQuery
                 Return False
               End If
             End If
-          Case eDataType.StringValue
+          Case eDataType.eText
             If Suchwert.Trim = "" Then
               If Not MessageBox.Show("Sie haben keinen Suchwert angegeben." & vbCrLf & vbCrLf & "Möchten Sie die Suche trotzdem ausführen?", _App.Version.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                 Return False
               End If
             End If
-          Case eDataType.DateBetween
+          Case eDataType.eBetweenDate
             If Not IsDate(BetweenValue1()) Or Not IsDate(BetweenValue2()) Then
               MessageBox.Show("Bitte geben Sie ein Start- und ein Enddatum an.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
               Return False
             End If
-          Case eDataType.NumberBetween
+          Case eDataType.eBetweenInteger
             If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(BetweenValue1()) Or Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(BetweenValue2()) Then
               MessageBox.Show("Bitte geben Sie einen Start- und einen Endwert an.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
               Return False
             End If
-          Case eDataType.GUID_Std
+          Case eDataType.eGUID
             If Suchwert.Trim = "" Then
               MessageBox.Show("Sie haben keine gültige GUID angegeben.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
               Return False
@@ -971,36 +971,36 @@ Public Class frmEditQuery
         Return False
       Else
         Select Case SelectedFilterField.DataType
-          Case eDataType.Int32
+          Case eDataType.eInteger
             If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Suchwert) Then
               MessageBox.Show("Bitte geben Sie einen numerischen Suchwert an.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
               Return False
             End If
-          Case eDataType.DoubleValue
+          Case eDataType.eDouble
             If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Suchwert) Then
               MessageBox.Show("Bitte geben Sie einen numerischen Suchwert an.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
               Return False
             End If
-          Case eDataType.TableRefValue
+          Case eDataType.eAuswahlID
             ' An empty reference was already confirmed in CheckEmptyValue, so it passes here. Only
             ' a non-empty value must be numeric.
             If Suchwert.Trim = "" Then Return True
             If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Suchwert) Then Return False
-          Case eDataType.DateValue
+          Case eDataType.eDate
             If Not IsDate(cboSuchwert.Value) Then Return False
-          Case eDataType.DateBetween
+          Case eDataType.eBetweenDate
             If Not IsDate(BetweenValue1()) Then Return False
             If Not IsDate(BetweenValue2()) Then Return False
-          Case eDataType.NumberBetween
+          Case eDataType.eBetweenInteger
             If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(BetweenValue1()) Then Return False
             If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(BetweenValue2()) Then Return False
-          Case eDataType.GUID_Std
+          Case eDataType.eGUID
             ' Quotes and braces are stripped as in Suchwert, so "{...}" and "'...'" pass when the
             ' GUID inside is valid.
             Return NORNERIO.Standard.Components.clsGlobalFunctions.IsGUID(cboSuchwert.Value.Replace("'", "").Replace("{", "").Replace("}", "").Trim)
-          Case eDataType.BooleanValue
-          Case eDataType.MemoValue
-          Case eDataType.TableRefValue_String
+          Case eDataType.eBoolean
+          Case eDataType.eMemo
+          Case eDataType.eAuswahlText
         End Select
         Return True
       End If
@@ -1075,30 +1075,30 @@ Public Class frmEditQuery
             Select Case _App.Database.DBMS
               ' Oracle and PostgreSQL upper-case both sides for a case-insensitive match and join
               ' text with ||. The Else branch for SQL Server uses +.
-              Case Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+              Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
                 Select Case _App.Optionen.Options.ArtDisplayModus
-                  Case eArtDisplayModus.Deutsch
+                  Case eArtDisplayModus.Art_Deutsch
                     Bedingung = ArtField & " IN (SELECT tblArten.ID_Art FROM tblArten WHERE UPPER(tblArten.Art_Deutsch) LIKE UPPER('" & Replace(_App.NetObjects.ArtData.ArtData(CInt(Suchwert)).Art_Deutsch, "'", "''") & "') AND tblArten.ID_Kategorie=" & _App.NetObjects.ArtData.ArtData(CInt(Suchwert)).ID_Kategorie & ")"
-                  Case eArtDisplayModus.Wissenschaftlich
+                  Case eArtDisplayModus.Art_Wissenschaftlich
                     Bedingung = ArtField & " IN (SELECT tblArten.ID_Art FROM tblArten WHERE UPPER(tblArten.Art_Wissenschaftlich) LIKE UPPER('" & Replace(_App.NetObjects.ArtData.ArtData(CInt(Suchwert)).Art_Wissenschaftlich, "'", "''") & "') AND tblArten.ID_Kategorie=" & _App.NetObjects.ArtData.ArtData(CInt(Suchwert)).ID_Kategorie & ")"
-                  Case eArtDisplayModus.Wissenschaftlich_Autor
+                  Case eArtDisplayModus.Art_Wissenschaftlich_Autor
                     Bedingung = ArtField & " IN (SELECT tblArten.ID_Art FROM tblArten WHERE UPPER(tblArten.Art_Wissenschaftlich || ' ' || tblArten.Autor) LIKE UPPER('" & Replace(_App.NetObjects.ArtData.ArtData(CInt(Suchwert)).Art_Wissenschaftlich_Autor, "'", "''") & "') AND tblArten.ID_Kategorie=" & _App.NetObjects.ArtData.ArtData(CInt(Suchwert)).ID_Kategorie & ")"
-                  Case eArtDisplayModus.Subgenus
+                  Case eArtDisplayModus.Art_Subgenus
                     Bedingung = ArtField & " IN (SELECT tblArten.ID_Art FROM tblArten WHERE UPPER(tblArten.Art_Subgenus) LIKE UPPER('" & Replace(_App.NetObjects.ArtData.ArtData(CInt(Suchwert)).Art_Wissenschaftlich, "'", "''") & "') AND tblArten.ID_Kategorie=" & _App.NetObjects.ArtData.ArtData(CInt(Suchwert)).ID_Kategorie & ")"
-                  Case eArtDisplayModus.Subgenus_Autor
+                  Case eArtDisplayModus.Art_Subgenus_Autor
                     Bedingung = ArtField & " IN (SELECT tblArten.ID_Art FROM tblArten WHERE UPPER(tblArten.Art_Subgenus || ' ' || tblArten.Autor) LIKE UPPER('" & Replace(_App.NetObjects.ArtData.ArtData(CInt(Suchwert)).Art_Wissenschaftlich_Autor, "'", "''") & "') AND tblArten.ID_Kategorie=" & _App.NetObjects.ArtData.ArtData(CInt(Suchwert)).ID_Kategorie & ")"
                 End Select
               Case Else
                 Select Case _App.Optionen.Options.ArtDisplayModus
-                  Case eArtDisplayModus.Deutsch
+                  Case eArtDisplayModus.Art_Deutsch
                     Bedingung = ArtField & " IN (SELECT tblArten.ID_Art FROM tblArten WHERE tblArten.Art_Deutsch LIKE '" & Replace(_App.NetObjects.ArtData.ArtData(CInt(Suchwert)).Art_Deutsch, "'", "''") & "' AND tblArten.ID_Kategorie=" & _App.NetObjects.ArtData.ArtData(CInt(Suchwert)).ID_Kategorie & ")"
-                  Case eArtDisplayModus.Wissenschaftlich
+                  Case eArtDisplayModus.Art_Wissenschaftlich
                     Bedingung = ArtField & " IN (SELECT tblArten.ID_Art FROM tblArten WHERE tblArten.Art_Wissenschaftlich LIKE '" & Replace(_App.NetObjects.ArtData.ArtData(CInt(Suchwert)).Art_Wissenschaftlich, "'", "''") & "' AND tblArten.ID_Kategorie=" & _App.NetObjects.ArtData.ArtData(CInt(Suchwert)).ID_Kategorie & ")"
-                  Case eArtDisplayModus.Wissenschaftlich_Autor
+                  Case eArtDisplayModus.Art_Wissenschaftlich_Autor
                     Bedingung = ArtField & " IN (SELECT tblArten.ID_Art FROM tblArten WHERE tblArten.Art_Wissenschaftlich + ' ' + tblArten.Autor LIKE '" & Replace(_App.NetObjects.ArtData.ArtData(CInt(Suchwert)).Art_Wissenschaftlich_Autor, "'", "''") & "' AND tblArten.ID_Kategorie=" & _App.NetObjects.ArtData.ArtData(CInt(Suchwert)).ID_Kategorie & ")"
-                  Case eArtDisplayModus.Subgenus
+                  Case eArtDisplayModus.Art_Subgenus
                     Bedingung = ArtField & " IN (SELECT tblArten.ID_Art FROM tblArten WHERE tblArten.Art_Subgenus LIKE '" & Replace(_App.NetObjects.ArtData.ArtData(CInt(Suchwert)).Art_Wissenschaftlich, "'", "''") & "' AND tblArten.ID_Kategorie=" & _App.NetObjects.ArtData.ArtData(CInt(Suchwert)).ID_Kategorie & ")"
-                  Case eArtDisplayModus.Subgenus_Autor
+                  Case eArtDisplayModus.Art_Subgenus_Autor
                     Bedingung = ArtField & " IN (SELECT tblArten.ID_Art FROM tblArten WHERE tblArten.Art_Subgenus + ' ' + tblArten.Autor LIKE '" & Replace(_App.NetObjects.ArtData.ArtData(CInt(Suchwert)).Art_Wissenschaftlich_Autor, "'", "''") & "' AND tblArten.ID_Kategorie=" & _App.NetObjects.ArtData.ArtData(CInt(Suchwert)).ID_Kategorie & ")"
                 End Select
             End Select
@@ -1113,7 +1113,7 @@ Public Class frmEditQuery
           ' '0102', every species whose code starts with '0102' is included, for example '010201'.
           If chkSearchChildArten.Checked Then
             Select Case _App.Database.DBMS
-              Case Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+              Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
                 SB.Append("(")
                 SB.Append(sNot & SelectedFilterField.FieldName & " IN (")
                 SB.Append("SELECT tblArten.ID_Art FROM tblArten WHERE ")
@@ -1139,30 +1139,30 @@ Public Class frmEditQuery
         Else
           If chkUseRefTableValue.Checked Then
             Select Case _App.Database.DBMS
-              Case Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+              Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
                 Select Case _App.Optionen.Options.ArtDisplayModus
-                  Case eArtDisplayModus.Deutsch
+                  Case eArtDisplayModus.Art_Deutsch
                     Bedingung = "UPPER(tblArten.Art_Deutsch) LIKE UPPER('" & Replace(_App.NetObjects.ArtData.ArtData(CInt(Suchwert)).Art_Deutsch, "'", "''") & "') AND tblArten.ID_Kategorie=" & _App.NetObjects.ArtData.ArtData(CInt(Suchwert)).ID_Kategorie
-                  Case eArtDisplayModus.Wissenschaftlich
+                  Case eArtDisplayModus.Art_Wissenschaftlich
                     Bedingung = "UPPER(tblArten.Art_Wissenschaftlich) LIKE UPPER('" & Replace(_App.NetObjects.ArtData.ArtData(CInt(Suchwert)).Art_Wissenschaftlich, "'", "''") & "') AND tblArten.ID_Kategorie=" & _App.NetObjects.ArtData.ArtData(CInt(Suchwert)).ID_Kategorie
-                  Case eArtDisplayModus.Wissenschaftlich_Autor
+                  Case eArtDisplayModus.Art_Wissenschaftlich_Autor
                     Bedingung = "UPPER(tblArten.Art_Wissenschaftlich || ' ' || tblArten.Autor) LIKE UPPER('" & Replace(_App.NetObjects.ArtData.ArtData(CInt(Suchwert)).Art_Wissenschaftlich_Autor, "'", "''") & "') AND tblArten.ID_Kategorie=" & _App.NetObjects.ArtData.ArtData(CInt(Suchwert)).ID_Kategorie
-                  Case eArtDisplayModus.Subgenus
+                  Case eArtDisplayModus.Art_Subgenus
                     Bedingung = "UPPER(tblArten.Art_Subgenus) LIKE UPPER('" & Replace(_App.NetObjects.ArtData.ArtData(CInt(Suchwert)).Art_Wissenschaftlich, "'", "''") & "') AND tblArten.ID_Kategorie=" & _App.NetObjects.ArtData.ArtData(CInt(Suchwert)).ID_Kategorie
-                  Case eArtDisplayModus.Subgenus_Autor
+                  Case eArtDisplayModus.Art_Subgenus_Autor
                     Bedingung = "UPPER(tblArten.Art_Subgenus || ' ' || tblArten.Autor) LIKE UPPER('" & Replace(_App.NetObjects.ArtData.ArtData(CInt(Suchwert)).Art_Wissenschaftlich_Autor, "'", "''") & "') AND tblArten.ID_Kategorie=" & _App.NetObjects.ArtData.ArtData(CInt(Suchwert)).ID_Kategorie
                 End Select
               Case Else
                 Select Case _App.Optionen.Options.ArtDisplayModus
-                  Case eArtDisplayModus.Deutsch
+                  Case eArtDisplayModus.Art_Deutsch
                     Bedingung = "tblArten.Art_Deutsch LIKE '" & Replace(_App.NetObjects.ArtData.ArtData(CInt(Suchwert)).Art_Deutsch, "'", "''") & "' AND tblArten.ID_Kategorie=" & _App.NetObjects.ArtData.ArtData(CInt(Suchwert)).ID_Kategorie
-                  Case eArtDisplayModus.Wissenschaftlich
+                  Case eArtDisplayModus.Art_Wissenschaftlich
                     Bedingung = "tblArten.Art_Wissenschaftlich LIKE '" & Replace(_App.NetObjects.ArtData.ArtData(CInt(Suchwert)).Art_Wissenschaftlich, "'", "''") & "' AND tblArten.ID_Kategorie=" & _App.NetObjects.ArtData.ArtData(CInt(Suchwert)).ID_Kategorie
-                  Case eArtDisplayModus.Wissenschaftlich_Autor
+                  Case eArtDisplayModus.Art_Wissenschaftlich_Autor
                     Bedingung = "tblArten.Art_Wissenschaftlich + ' ' + tblArten.Autor LIKE '" & Replace(_App.NetObjects.ArtData.ArtData(CInt(Suchwert)).Art_Wissenschaftlich_Autor, "'", "''") & "' AND tblArten.ID_Kategorie=" & _App.NetObjects.ArtData.ArtData(CInt(Suchwert)).ID_Kategorie
-                  Case eArtDisplayModus.Subgenus
+                  Case eArtDisplayModus.Art_Subgenus
                     Bedingung = "tblArten.Art_Subgenus LIKE '" & Replace(_App.NetObjects.ArtData.ArtData(CInt(Suchwert)).Art_Wissenschaftlich, "'", "''") & "' AND tblArten.ID_Kategorie=" & _App.NetObjects.ArtData.ArtData(CInt(Suchwert)).ID_Kategorie
-                  Case eArtDisplayModus.Subgenus_Autor
+                  Case eArtDisplayModus.Art_Subgenus_Autor
                     Bedingung = "tblArten.Art_Subgenus + ' ' + tblArten.Autor LIKE '" & Replace(_App.NetObjects.ArtData.ArtData(CInt(Suchwert)).Art_Wissenschaftlich_Autor, "'", "''") & "' AND tblArten.ID_Kategorie=" & _App.NetObjects.ArtData.ArtData(CInt(Suchwert)).ID_Kategorie
                 End Select
             End Select
@@ -1171,7 +1171,7 @@ Public Class frmEditQuery
           End If
           If chkSearchChildArten.Checked Then
             Select Case _App.Database.DBMS
-              Case Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+              Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
                 SB.Append("(")
                 SB.Append(sNot & "tblArten.SystemCode LIKE (")
                 SB.Append("SELECT tblArten.SystemCode || '%' ")
@@ -1205,24 +1205,24 @@ Public Class frmEditQuery
         End If
 
         Select Case FilterType
-          Case BaseClasses.clsFilterFields.eFilterType.Filter_Standort
+          Case BaseClasses.clsFilterFields.eFilterType.Orte_Details
             ' FilterEntity picks the outer column that the location subselect is tied to. The
             ' closing bracket is added after the inner Select.
             Select Case FilterEntity
-              Case eFilterEntity.Daten
+              Case eFilterEntity.Beobachtungen
                 SB.Append("(tblDaten.GUID_Ort IN ")
-              Case eFilterEntity.Geometrie
+              Case eFilterEntity.OrteUndGebiete
                 SB.Append("(tblGeometrie.GUID_Ort IN ")
             End Select
             Select Case SelectedFilterField.DataType
-              Case eDataType.BooleanValue
+              Case eDataType.eBoolean
                 ' A search value of "1" matches Wert '1'. Every other value matches Wert '2'.
                 If Suchwert = "1" Then
                   SB.Append("(SELECT DISTINCT tblGeometrieDetails.GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=" & SelectedFilterField.ID_Field & " AND tblGeometrieDetails.Wert LIKE '1')")
                 Else
                   SB.Append("(SELECT DISTINCT tblGeometrieDetails.GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=" & SelectedFilterField.ID_Field & " AND tblGeometrieDetails.Wert LIKE '2')")
                 End If
-              Case eDataType.Int32
+              Case eDataType.eInteger
                 ' The relation list for this filter type offers only "=" and "<>", so every
                 ' relation other than "=" means "<>". The number is compared as text with LIKE, so
                 ' it has to equal the stored string exactly.
@@ -1231,21 +1231,21 @@ Public Class frmEditQuery
                 Else
                   SB.Append("(SELECT DISTINCT tblGeometrieDetails.GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=" & SelectedFilterField.ID_Field & " AND NOT tblGeometrieDetails.Wert LIKE '" & Suchwert & "')")
                 End If
-              Case eDataType.DoubleValue
+              Case eDataType.eDouble
                 If Relation = "=" Then
                   SB.Append("(SELECT DISTINCT tblGeometrieDetails.GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=" & SelectedFilterField.ID_Field & " AND tblGeometrieDetails.Wert LIKE '" & Suchwert & "')")
                 Else
                   SB.Append("(SELECT DISTINCT tblGeometrieDetails.GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=" & SelectedFilterField.ID_Field & " AND NOT tblGeometrieDetails.Wert LIKE '" & Suchwert & "')")
                 End If
-              Case eDataType.TableRefValue
+              Case eDataType.eAuswahlID
                 If Relation = "=" Then
                   SB.Append("(SELECT DISTINCT tblGeometrieDetails.GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=" & SelectedFilterField.ID_Field & " AND tblGeometrieDetails.ID_Referenz=" & Suchwert & ")")
                 Else
                   SB.Append("(SELECT DISTINCT tblGeometrieDetails.GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=" & SelectedFilterField.ID_Field & " AND NOT tblGeometrieDetails.ID_Referenz=" & Suchwert & ")")
                 End If
-              Case eDataType.TableRefValue_String
+              Case eDataType.eAuswahlText
                 Select Case _App.Database.DBMS
-                  Case Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+                  Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
                     ' For string types, "enthält" ("*") goes through the same LIKE as "=". The %
                     ' signs are already inside Suchwert.
                     Select Case Relation.Trim.ToLower
@@ -1264,7 +1264,7 @@ Public Class frmEditQuery
                 End Select
               Case Else
                 Select Case _App.Database.DBMS
-                  Case Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+                  Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
                     If Relation = "=" Then
                       SB.Append("(SELECT DISTINCT tblGeometrieDetails.GUID_Ort FROM tblGeometrieDetails WHERE tblGeometrieDetails.ID_Zusatzinfo=" & SelectedFilterField.ID_Field & " AND UPPER(tblGeometrieDetails.Wert) LIKE UPPER(" & Suchwert & "))")
                     Else
@@ -1281,7 +1281,7 @@ Public Class frmEditQuery
             SB.Append(")")
             Return SB.ToString
 
-          Case BaseClasses.clsFilterFields.eFilterType.Filter_Ortstyp
+          Case BaseClasses.clsFilterFields.eFilterType.Orte_Ortstypen
             sNot = ""
             sRelation = Relation
             If sRelation = "<>" Then
@@ -1291,16 +1291,16 @@ Public Class frmEditQuery
               sRelation = "="
             End If
             Select Case FilterEntity
-              Case eFilterEntity.Daten
+              Case eFilterEntity.Beobachtungen
                 SB.Append("(" & sNot & "tblDaten.GUID_Ort IN ")
-              Case eFilterEntity.Geometrie
+              Case eFilterEntity.OrteUndGebiete
                 SB.Append("(" & sNot & "tblGeometrie.GUID_Ort IN ")
             End Select
             SB.Append("(SELECT tblGeometrieOrtstypen.GUID_Ort FROM tblGeometrieOrtstypen WHERE tblGeometrieOrtstypen.ID_Ortstyp = " & Suchwert & ")")
             SB.Append(")")
             Return SB.ToString
 
-          Case BaseClasses.clsFilterFields.eFilterType.Filter_Ort
+          Case BaseClasses.clsFilterFields.eFilterType.Orte_Standard
             sNot = ""
             sRelation = Relation
             If sRelation = "<>" Then
@@ -1308,18 +1308,18 @@ Public Class frmEditQuery
               sRelation = "="
             End If
             Select Case FilterEntity
-              Case eFilterEntity.Daten
+              Case eFilterEntity.Beobachtungen
                 SB.Append("(")
-              Case eFilterEntity.Geometrie
+              Case eFilterEntity.OrteUndGebiete
                 SB.Append("(")
             End Select
             Select Case SelectedFilterField.DataType
               ' For string types Suchwert is already a quoted literal, wrapped as '%...%' when
               ' "enthält" or the wildcard box is chosen. That is why "=" and "*" both use LIKE and
               ' no separate contains branch is needed.
-              Case eDataType.StringValue, eDataType.MemoValue, eDataType.TableRefValue_String
+              Case eDataType.eText, eDataType.eMemo, eDataType.eAuswahlText
                 Select Case _App.Database.DBMS
-                  Case Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+                  Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
                     ' A FieldName containing #VALUE# is a complete condition template. For "Hoehe
                     ' #RELATION# #VALUE#" with relation "<>" and value 5, the result is "NOT Hoehe
                     ' = 5".
@@ -1337,7 +1337,7 @@ Public Class frmEditQuery
                       SB.Append(sNot & SelectedFilterField.FieldName & " LIKE " & Suchwert)
                     End If
                 End Select
-              Case eDataType.Logic_Constant
+              Case eDataType.eNoValue
                 ' For Logic_Constant, FieldName is itself the whole condition and no value is
                 ' used. "<>" only adds NOT in front of it.
                 SB.Append(sNot & SelectedFilterField.FieldName)
@@ -1351,14 +1351,14 @@ Public Class frmEditQuery
                 End If
             End Select
             Select Case FilterEntity
-              Case eFilterEntity.Daten
+              Case eFilterEntity.Beobachtungen
                 SB.Append(")")
-              Case eFilterEntity.Geometrie
+              Case eFilterEntity.OrteUndGebiete
                 SB.Append(")")
             End Select
             Return SB.ToString
 
-          Case BaseClasses.clsFilterFields.eFilterType.Filter_Arten
+          Case BaseClasses.clsFilterFields.eFilterType.Arten_Standard
             sNot = ""
             sRelation = Relation
             If sRelation = "<>" Then
@@ -1370,13 +1370,13 @@ Public Class frmEditQuery
               ' outer table.
               Case "ID_SpezielleGruppe".Trim.ToLower
                 Select Case FilterEntity
-                  Case eFilterEntity.Daten
+                  Case eFilterEntity.Beobachtungen
                     ' With child species, the group's species are first turned into their
                     ' SystemCodes. Every species whose code starts with one of them is then joined
                     ' in.
                     If chkSearchChildArten.Checked Then
                       Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+                        Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
                           SB.Append("(tblDaten.ID_Art IN (SELECT a.ID_Art FROM tblArten a JOIN (SELECT tblArten.SystemCode FROM tblArten WHERE tblArten.ID_Art IN (SELECT tblArtengruppenMapping.ID_Art FROM tblArtengruppenMapping WHERE tblArtengruppenMapping.ID_SpezielleGruppe=" & Suchwert & ")) basis ON a.SystemCode LIKE basis.SystemCode || '%'))")
                         Case Else
                           SB.Append("(tblDaten.ID_Art IN (SELECT a.ID_Art FROM tblArten a JOIN (SELECT tblArten.SystemCode FROM tblArten WHERE tblArten.ID_Art IN (SELECT tblArtengruppenMapping.ID_Art FROM tblArtengruppenMapping WHERE tblArtengruppenMapping.ID_SpezielleGruppe=" & Suchwert & ")) basis ON a.SystemCode LIKE basis.SystemCode + '%'))")
@@ -1387,7 +1387,7 @@ Public Class frmEditQuery
                   Case eFilterEntity.Arten
                     If chkSearchChildArten.Checked Then
                       Select Case Application.Database.DBMS
-                        Case Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+                        Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
                           SB.Append("(tblArten.ID_Art IN (SELECT a.ID_Art FROM tblArten a JOIN (SELECT tblArten.SystemCode FROM tblArten WHERE tblArten.ID_Art IN (SELECT tblArtengruppenMapping.ID_Art FROM tblArtengruppenMapping WHERE tblArtengruppenMapping.ID_SpezielleGruppe=" & Suchwert & ")) basis ON a.SystemCode LIKE basis.SystemCode || '%'))")
                         Case Else
                           SB.Append("(tblArten.ID_Art IN (SELECT a.ID_Art FROM tblArten a JOIN (SELECT tblArten.SystemCode FROM tblArten WHERE tblArten.ID_Art IN (SELECT tblArtengruppenMapping.ID_Art FROM tblArtengruppenMapping WHERE tblArtengruppenMapping.ID_SpezielleGruppe=" & Suchwert & ")) basis ON a.SystemCode LIKE basis.SystemCode + '%'))")
@@ -1404,9 +1404,9 @@ Public Class frmEditQuery
                   SB.Append(sNot & SelectedFilterField.RefFieldName & " LIKE " & RefValue)
                 Else
                   Select Case SelectedFilterField.DataType
-                    Case eDataType.StringValue, eDataType.MemoValue, eDataType.TableRefValue_String
+                    Case eDataType.eText, eDataType.eMemo, eDataType.eAuswahlText
                       Select Case _App.Database.DBMS
-                        Case Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+                        Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
                           If SelectedFilterField.FieldName.Contains("#VALUE#") Then
                             SB.Append(sNot & SelectedFilterField.FieldName.Replace("#RELATION#", sRelation).Replace("#VALUE#", Suchwert))
                           Else
@@ -1419,7 +1419,7 @@ Public Class frmEditQuery
                             SB.Append(sNot & SelectedFilterField.FieldName & " LIKE " & Suchwert)
                           End If
                       End Select
-                    Case eDataType.Logic_Constant
+                    Case eDataType.eNoValue
                       SB.Append(sNot & SelectedFilterField.FieldName)
                     Case Else
                       If SelectedFilterField.FieldName.Contains("#VALUE#") Then
@@ -1433,7 +1433,7 @@ Public Class frmEditQuery
             End Select
             Return SB.ToString
 
-          Case BaseClasses.clsFilterFields.eFilterType.Filter_AufnahmeArt
+          Case BaseClasses.clsFilterFields.eFilterType.Aufnahme_Art
             sNot = ""
             sRelation = Relation
             If sRelation = "<>" Then
@@ -1445,9 +1445,9 @@ Public Class frmEditQuery
               SB.Append(sNot & SelectedFilterField.RefFieldName & " LIKE " & RefValue)
             Else
               Select Case SelectedFilterField.DataType
-                Case eDataType.StringValue, eDataType.MemoValue, eDataType.TableRefValue_String
+                Case eDataType.eText, eDataType.eMemo, eDataType.eAuswahlText
                   Select Case _App.Database.DBMS
-                    Case Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+                    Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
                       If SelectedFilterField.FieldName.Contains("#VALUE#") Then
                         SB.Append(sNot & SelectedFilterField.FieldName.Replace("#RELATION#", sRelation).Replace("#VALUE#", Suchwert))
                       Else
@@ -1460,7 +1460,7 @@ Public Class frmEditQuery
                         SB.Append(sNot & SelectedFilterField.FieldName & " LIKE " & Suchwert)
                       End If
                   End Select
-                Case eDataType.Logic_Constant
+                Case eDataType.eNoValue
                   SB.Append(sNot & SelectedFilterField.FieldName)
                 Case Else
                   If SelectedFilterField.FieldName.Contains("#VALUE#") Then
@@ -1473,15 +1473,15 @@ Public Class frmEditQuery
             SB.Append(")")
             Return SB.ToString
 
-          Case BaseClasses.clsFilterFields.eFilterType.Filter_Steckbrief
+          Case BaseClasses.clsFilterFields.eFilterType.Arten_Steckbrief
             Select Case FilterEntity
-              Case eFilterEntity.Daten
+              Case eFilterEntity.Beobachtungen
                 SB.Append("(tblDaten.ID_Art IN ")
               Case eFilterEntity.Arten
                 SB.Append("(tblArten.ID_Art IN ")
             End Select
             Select Case SelectedFilterField.DataType
-              Case eDataType.BooleanValue
+              Case eDataType.eBoolean
                 If Suchwert = "1" Then
                   ' Profile details only count when they are visible. They must also belong to the
                   ' configured _App.System.Bundesland or to the fixed ID 20016.
@@ -1489,7 +1489,7 @@ Public Class frmEditQuery
                 Else
                   SB.Append("(SELECT DISTINCT tblArtenDetails.ID_Art FROM tblArtenDetails WHERE tblArtenDetails.ID_Referenz=" & SelectedFilterField.ID_Field & " AND tblArtenDetails.Wert_Bit=0 AND tblArtenDetails.Flag_Visible=1 AND tblArtenDetails.ID_Bundesland IN (" & CInt(_App.System.Bundesland) & ",20016))")
                 End If
-              Case eDataType.Int32
+              Case eDataType.eInteger
                 ' Profile integers and references are compared on Wert_Long. Only "=" and "<>" are
                 ' offered for this filter type.
                 If Relation = "=" Then
@@ -1497,15 +1497,15 @@ Public Class frmEditQuery
                 Else
                   SB.Append("(SELECT DISTINCT tblArtenDetails.ID_Art FROM tblArtenDetails WHERE tblArtenDetails.ID_Referenz=" & SelectedFilterField.ID_Field & " AND NOT tblArtenDetails.Wert_Long=" & Suchwert & " AND tblArtenDetails.Flag_Visible=1 AND tblArtenDetails.ID_Bundesland IN (" & CInt(_App.System.Bundesland) & ",20016))")
                 End If
-              Case eDataType.TableRefValue
+              Case eDataType.eAuswahlID
                 If Relation = "=" Then
                   SB.Append("(SELECT DISTINCT tblArtenDetails.ID_Art FROM tblArtenDetails WHERE tblArtenDetails.ID_Referenz=" & SelectedFilterField.ID_Field & " AND tblArtenDetails.Wert_Long=" & Suchwert & " AND tblArtenDetails.Flag_Visible=1 AND tblArtenDetails.ID_Bundesland IN (" & CInt(_App.System.Bundesland) & ",20016))")
                 Else
                   SB.Append("(SELECT DISTINCT tblArtenDetails.ID_Art FROM tblArtenDetails WHERE tblArtenDetails.ID_Referenz=" & SelectedFilterField.ID_Field & " AND NOT tblArtenDetails.Wert_Long=" & Suchwert & " AND tblArtenDetails.Flag_Visible=1 AND tblArtenDetails.ID_Bundesland IN (" & CInt(_App.System.Bundesland) & ",20016))")
                 End If
-              Case eDataType.MemoValue
+              Case eDataType.eMemo
                 Select Case _App.Database.DBMS
-                  Case Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+                  Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
                     If Relation = "=" Then
                       SB.Append("(SELECT DISTINCT tblArtenDetails.ID_Art FROM tblArtenDetails WHERE tblArtenDetails.ID_Referenz=" & SelectedFilterField.ID_Field & " AND UPPER(tblArtenDetails.Wert_Memo) LIKE UPPER(" & Suchwert & ") AND tblArtenDetails.Flag_Visible=1 AND tblArtenDetails.ID_Bundesland IN (" & CInt(_App.System.Bundesland) & ",20016))")
                     Else
@@ -1520,7 +1520,7 @@ Public Class frmEditQuery
                 End Select
               Case Else
                 Select Case _App.Database.DBMS
-                  Case Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+                  Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
                     If Relation = "=" Then
                       SB.Append("(SELECT DISTINCT tblArtenDetails.ID_Art FROM tblArtenDetails WHERE tblArtenDetails.ID_Referenz=" & SelectedFilterField.ID_Field & " AND UPPER(tblArtenDetails.Wert_String) LIKE UPPER(" & Suchwert & ") AND tblArtenDetails.Flag_Visible=1 AND tblArtenDetails.ID_Bundesland IN (" & CInt(_App.System.Bundesland) & ",20016))")
                     Else
@@ -1537,7 +1537,7 @@ Public Class frmEditQuery
             SB.Append(")")
             Return SB.ToString
 
-          Case BaseClasses.clsFilterFields.eFilterType.Filter_SteckbriefMemos
+          Case BaseClasses.clsFilterFields.eFilterType.Arten_Steckbrief_Memos
             sNot = ""
             sRelation = Relation
             If sRelation = "<>" Then
@@ -1545,7 +1545,7 @@ Public Class frmEditQuery
               sRelation = "="
             End If
             Select Case FilterEntity
-              Case eFilterEntity.Daten
+              Case eFilterEntity.Beobachtungen
                 ' The opening "(... IN (SELECT ... WHERE (" holds three open brackets. The
                 ' matching ")))" is appended after the condition below.
                 SB.Append("(tblDaten.ID_Art IN (SELECT tblArtenMemos.ID_Art FROM tblArtenMemos WHERE (")
@@ -1553,9 +1553,9 @@ Public Class frmEditQuery
                 SB.Append("(tblArten.ID_Art IN (SELECT tblArtenMemos.ID_Art FROM tblArtenMemos WHERE (")
             End Select
             Select Case SelectedFilterField.DataType
-              Case eDataType.StringValue, eDataType.MemoValue, eDataType.TableRefValue_String
+              Case eDataType.eText, eDataType.eMemo, eDataType.eAuswahlText
                 Select Case _App.Database.DBMS
-                  Case Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+                  Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
                     If SelectedFilterField.FieldName.Contains("#VALUE#") Then
                       SB.Append(sNot & SelectedFilterField.FieldName.Replace("#RELATION#", sRelation).Replace("#VALUE#", Suchwert))
                     Else
@@ -1576,14 +1576,14 @@ Public Class frmEditQuery
                 End If
             End Select
             Select Case FilterEntity
-              Case eFilterEntity.Daten
+              Case eFilterEntity.Beobachtungen
                 SB.Append(")))")
               Case eFilterEntity.Arten
                 SB.Append(")))")
             End Select
             Return SB.ToString
 
-          Case BaseClasses.clsFilterFields.eFilterType.Filter_Daten
+          Case BaseClasses.clsFilterFields.eFilterType.Beobachtungen_Standard
             sNot = ""
             sRelation = Relation
             If sRelation = "<>" Then
@@ -1593,18 +1593,18 @@ Public Class frmEditQuery
             Select Case FilterEntity
               ' Observation fields have no condition for the geometry entity, so an empty string
               ' is returned.
-              Case eFilterEntity.Geometrie
+              Case eFilterEntity.OrteUndGebiete
                 Return ""
-              Case eFilterEntity.Daten
+              Case eFilterEntity.Beobachtungen
                 SB.Append("(")
             End Select
             If RefValue.Trim <> "" Then
               SB.Append(sNot & SelectedFilterField.RefFieldName & " LIKE " & RefValue)
             Else
               Select Case SelectedFilterField.DataType
-                Case eDataType.StringValue, eDataType.MemoValue, eDataType.TableRefValue_String
+                Case eDataType.eText, eDataType.eMemo, eDataType.eAuswahlText
                   Select Case _App.Database.DBMS
-                    Case Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+                    Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
                       If SelectedFilterField.FieldName.Contains("#VALUE#") Then
                         SB.Append(sNot & SelectedFilterField.FieldName.Replace("#RELATION#", sRelation).Replace("#VALUE#", Suchwert))
                       Else
@@ -1617,20 +1617,20 @@ Public Class frmEditQuery
                         SB.Append(sNot & SelectedFilterField.FieldName & " LIKE " & Suchwert)
                       End If
                   End Select
-                Case eDataType.Logic_Constant
+                Case eDataType.eNoValue
                   SB.Append(sNot & SelectedFilterField.FieldName)
-                Case eDataType.DateBetween
+                Case eDataType.eBetweenDate
                   ' GetQuery returned early if IsValueValid failed, so both bounds already parse
                   ' and CDate is safe here. PostgreSQL's ::date and Oracle's trunc drop the time
                   ' part, so the end date covers its whole day.
                   Select Case _App.Database.DBMS
-                    Case Enums.eDBMS.PostgreSQL
+                    Case Enums.eDBMS.ePostGreSQL
                       ' FieldName may carry a "#between#" marker that only tags the field. It is
                       ' removed before the column name goes into the SQL.
                       SB.Append(sNot & SelectedFilterField.FieldName.Replace("#between#", "") & "::date BETWEEN ")
                       SB.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatDate(CDate(BetweenValue1()), _App.Database.OLEDBConnection, False) & " AND ")
                       SB.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatDate(CDate(BetweenValue2()), _App.Database.OLEDBConnection, False))
-                    Case Enums.eDBMS.Oracle
+                    Case Enums.eDBMS.eOracle
                       SB.Append(sNot & "trunc(" & SelectedFilterField.FieldName.Replace("#between#", "") & ") BETWEEN ")
                       SB.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatDate(CDate(BetweenValue1()), _App.Database.OLEDBConnection, False) & " AND ")
                       SB.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatDate(CDate(BetweenValue2()), _App.Database.OLEDBConnection, False))
@@ -1639,14 +1639,14 @@ Public Class frmEditQuery
                       SB.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatDate(CDate(BetweenValue1()), _App.Database.OLEDBConnection, False) & " AND ")
                       SB.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatDate(CDate(BetweenValue2()), _App.Database.OLEDBConnection, False))
                   End Select
-                Case eDataType.NumberBetween
+                Case eDataType.eBetweenInteger
                   SB.Append(sNot & SelectedFilterField.FieldName.Replace("#between#", "") & " BETWEEN " & BetweenValue1() & " AND " & BetweenValue2())
-                Case eDataType.DateValue
+                Case eDataType.eDate
                   ' Suchwert returns "" for a date that does not parse, and IsValueValid has
                   ' already rejected that case. So CDate only ever sees a valid date here.
                   Datum = CDate(Suchwert)
                   Select Case _App.Database.DBMS
-                    Case Enums.eDBMS.SQLServer
+                    Case Enums.eDBMS.eSQLServer
                       ' IsDateWithTime decides the precision. With a time, both sides are compared
                       ' to the minute as SMALLDATETIME; without one, the column is cut to its
                       ' date. The literal is written day-first, so the server session has to read
@@ -1656,7 +1656,7 @@ Public Class frmEditQuery
                       Else
                         SB.Append(sNot & "CONVERT(DATE," & SelectedFilterField.FieldName & ")" & sRelation & "'" & Datum.ToString("dd.MM.yyyy") & "'")
                       End If
-                    Case Enums.eDBMS.Oracle
+                    Case Enums.eDBMS.eOracle
                       If NORNERIO.Standard.Components.clsGlobalFunctions.IsDateWithTime(Suchwert) Then
                         ' As in the Aufnahme block, only the "=" branch needs sNot. "<>" has
                         ' already been rewritten to NOT plus "=".
@@ -1686,7 +1686,7 @@ Public Class frmEditQuery
                             SB.Append("trunc(" & SelectedFilterField.FieldName & ") > to_date('" & Datum.ToString("dd.MM.yyyy") & "','dd.mm.yyyy')")
                         End Select
                       End If
-                    Case Enums.eDBMS.PostgreSQL
+                    Case Enums.eDBMS.ePostGreSQL
                       If NORNERIO.Standard.Components.clsGlobalFunctions.IsDateWithTime(Suchwert) Then
                         Select Case sRelation
                           Case "="
@@ -1726,12 +1726,12 @@ Public Class frmEditQuery
               End Select
             End If
             Select Case FilterEntity
-              Case eFilterEntity.Daten
+              Case eFilterEntity.Beobachtungen
                 SB.Append(")")
             End Select
             Return SB.ToString
 
-          Case BaseClasses.clsFilterFields.eFilterType.Filter_Monitoring
+          Case BaseClasses.clsFilterFields.eFilterType.Beobachtungen_Monitoring_Daten
             sNot = ""
             sRelation = Relation
             If sRelation = "<>" Then
@@ -1739,23 +1739,23 @@ Public Class frmEditQuery
               sRelation = "="
             End If
             Select Case FilterEntity
-              Case eFilterEntity.Geometrie
+              Case eFilterEntity.OrteUndGebiete
                 Return ""
-              Case eFilterEntity.Daten
+              Case eFilterEntity.Beobachtungen
                 SB.Append("(tblDaten.GUID_Daten IN ")
             End Select
             Select Case SelectedFilterField.DataType
-              Case eDataType.TableRefValue
+              Case eDataType.eAuswahlID
                 If Relation = "=" Then
                   SB.Append("(SELECT DISTINCT tblMonitoringDaten.GUID_Daten FROM tblMonitoringDaten WHERE tblMonitoringDaten.ID_Parameter=" & SelectedFilterField.ID_Field & " AND tblMonitoringDaten.ID_Referenz=" & Suchwert & ")")
                 Else
                   SB.Append("(SELECT DISTINCT tblMonitoringDaten.GUID_Daten FROM tblMonitoringDaten WHERE tblMonitoringDaten.ID_Parameter=" & SelectedFilterField.ID_Field & " AND NOT tblMonitoringDaten.ID_Referenz=" & Suchwert & ")")
                 End If
-              Case eDataType.DoubleValue
+              Case eDataType.eDouble
                 ' Monitoring offers the full operator list for numbers, so Relation is used as it
                 ' stands and not split into NOT and "=".
                 SB.Append("(SELECT DISTINCT tblMonitoringDaten.GUID_Daten FROM tblMonitoringDaten WHERE tblMonitoringDaten.ID_Parameter=" & SelectedFilterField.ID_Field & " AND tblMonitoringDaten.Wert_Long" & Relation & Suchwert & ")")
-              Case eDataType.BooleanValue
+              Case eDataType.eBoolean
                 If Relation = "=" Then
                   SB.Append("(SELECT DISTINCT tblMonitoringDaten.GUID_Daten FROM tblMonitoringDaten WHERE tblMonitoringDaten.ID_Parameter=" & SelectedFilterField.ID_Field & " AND tblMonitoringDaten.ID_Referenz=" & Suchwert & ")")
                 Else
@@ -1772,7 +1772,7 @@ Public Class frmEditQuery
             SB.Append(")")
             Return SB.ToString
 
-          Case BaseClasses.clsFilterFields.eFilterType.Filter_Anzahl
+          Case BaseClasses.clsFilterFields.eFilterType.Beobachtungen_Anzahlen
             ' ID_Field 0 means the count is a column of the outer query. Any other ID selects a
             ' count type in tblDatenAnzahl. Relation goes in unchanged, so "<>" stays "<>".
             If SelectedFilterField.ID_Field = 0 Then
@@ -1784,18 +1784,18 @@ Public Class frmEditQuery
             End If
             Return SB.ToString
 
-          Case BaseClasses.clsFilterFields.eFilterType.Filter_Details
+          Case BaseClasses.clsFilterFields.eFilterType.Beobachtungen_Details
             Select Case FilterEntity
-              Case eFilterEntity.Geometrie
+              Case eFilterEntity.OrteUndGebiete
                 Return ""
-              Case eFilterEntity.Daten
+              Case eFilterEntity.Beobachtungen
                 SB.Append("(tblDaten.GUID_Daten IN ")
             End Select
             ' ID_Field 0 marks a free detail entry, matched by the stored name UserItem with
             ' ID_UF=0. Its quotes are doubled because FieldName is put in as a literal.
             If SelectedFilterField.ID_Field = 0 Then
               Select Case _App.Database.DBMS
-                Case Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+                Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
                   Select Case Relation.Trim.ToLower
                     Case "=", "*"
                       SB.Append("(SELECT DISTINCT tblDetails.GUID_Daten FROM tblDetails WHERE tblDetails.ID_UF=0 AND UPPER(tblDetails.UserItem)=UPPER('" & Replace(SelectedFilterField.FieldName, "'", "''") & "') AND UPPER(tblDetails.Wert) LIKE UPPER(" & Suchwert & "))")
@@ -1811,7 +1811,7 @@ Public Class frmEditQuery
                   End Select
               End Select
               Select Case FilterEntity
-                Case eFilterEntity.Daten
+                Case eFilterEntity.Beobachtungen
                   SB.Append(")")
               End Select
               ' This branch closes the outer bracket itself and returns early, so the typed
@@ -1819,7 +1819,7 @@ Public Class frmEditQuery
               Return SB.ToString
             End If
             Select Case SelectedFilterField.DataType
-              Case eDataType.BooleanValue
+              Case eDataType.eBoolean
                 ' For detail fields a value of "1" matches Wert '1'. Every other value matches
                 ' Wert '0'.
                 If Suchwert = "1" Then
@@ -1827,27 +1827,27 @@ Public Class frmEditQuery
                 Else
                   SB.Append("(SELECT DISTINCT tblDetails.GUID_Daten FROM tblDetails WHERE tblDetails.ID_UF=" & SelectedFilterField.ID_Field & " AND tblDetails.Wert LIKE '0')")
                 End If
-              Case eDataType.Int32
+              Case eDataType.eInteger
                 If Relation = "=" Then
                   SB.Append("(SELECT DISTINCT tblDetails.GUID_Daten FROM tblDetails WHERE tblDetails.ID_UF=" & SelectedFilterField.ID_Field & " AND tblDetails.Wert LIKE '" & Suchwert & "')")
                 Else
                   SB.Append("(SELECT DISTINCT tblDetails.GUID_Daten FROM tblDetails WHERE tblDetails.ID_UF=" & SelectedFilterField.ID_Field & " AND NOT tblDetails.Wert LIKE '" & Suchwert & "')")
                 End If
-              Case eDataType.DoubleValue
+              Case eDataType.eDouble
                 If Relation = "=" Then
                   SB.Append("(SELECT DISTINCT tblDetails.GUID_Daten FROM tblDetails WHERE tblDetails.ID_UF=" & SelectedFilterField.ID_Field & " AND tblDetails.Wert LIKE '" & Suchwert & "')")
                 Else
                   SB.Append("(SELECT DISTINCT tblDetails.GUID_Daten FROM tblDetails WHERE tblDetails.ID_UF=" & SelectedFilterField.ID_Field & " AND NOT tblDetails.Wert LIKE '" & Suchwert & "')")
                 End If
-              Case eDataType.TableRefValue
+              Case eDataType.eAuswahlID
                 If Relation = "=" Then
                   SB.Append("(SELECT DISTINCT tblDetails.GUID_Daten FROM tblDetails WHERE tblDetails.ID_UF=" & SelectedFilterField.ID_Field & " AND tblDetails.Wert LIKE '" & Suchwert & "')")
                 Else
                   SB.Append("(SELECT DISTINCT tblDetails.GUID_Daten FROM tblDetails WHERE tblDetails.ID_UF=" & SelectedFilterField.ID_Field & " AND NOT tblDetails.Wert LIKE '" & Suchwert & "')")
                 End If
-              Case eDataType.TableRefValue_String
+              Case eDataType.eAuswahlText
                 Select Case _App.Database.DBMS
-                  Case Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+                  Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
                     Select Case Relation.Trim.ToLower
                       Case "=", "*"
                         SB.Append("(SELECT DISTINCT tblDetails.GUID_Daten FROM tblDetails WHERE tblDetails.ID_UF=" & SelectedFilterField.ID_Field & " AND UPPER(tblDetails.Wert) LIKE UPPER(" & Suchwert & "))")
@@ -1864,7 +1864,7 @@ Public Class frmEditQuery
                 End Select
               Case Else
                 Select Case _App.Database.DBMS
-                  Case Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+                  Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
                     Select Case Relation.Trim.ToLower
                       Case "=", "*"
                         SB.Append("(SELECT DISTINCT tblDetails.GUID_Daten FROM tblDetails WHERE tblDetails.ID_UF=" & SelectedFilterField.ID_Field & " AND UPPER(tblDetails.Wert) LIKE UPPER(" & Suchwert & "))")
@@ -1883,7 +1883,7 @@ Public Class frmEditQuery
             SB.Append(")")
             Return SB.ToString
 
-          Case BaseClasses.clsFilterFields.eFilterType.Filter_Aufnahme
+          Case BaseClasses.clsFilterFields.eFilterType.Aufnahme_Standard
             sNot = ""
             sRelation = Relation
             If sRelation = "<>" Then
@@ -1891,9 +1891,9 @@ Public Class frmEditQuery
               sRelation = "="
             End If
             Select Case FilterEntity
-              Case eFilterEntity.Geometrie
+              Case eFilterEntity.OrteUndGebiete
                 Return ""
-              Case eFilterEntity.Daten
+              Case eFilterEntity.Beobachtungen
                 ' Survey fields are reached through tblDaten.GUID_Group. The two brackets opened
                 ' here are closed by the "))" at the end of this case.
                 SB.Append("(tblDaten.GUID_Group IN (SELECT GUID_Aufnahme FROM tblAufnahme WHERE ")
@@ -1902,9 +1902,9 @@ Public Class frmEditQuery
               SB.Append(sNot & SelectedFilterField.RefFieldName & " LIKE " & RefValue)
             Else
               Select Case SelectedFilterField.DataType
-                Case eDataType.StringValue, eDataType.MemoValue, eDataType.TableRefValue_String
+                Case eDataType.eText, eDataType.eMemo, eDataType.eAuswahlText
                   Select Case _App.Database.DBMS
-                    Case Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+                    Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
                       If SelectedFilterField.FieldName.Contains("#VALUE#") Then
                         SB.Append(sNot & SelectedFilterField.FieldName.Replace("#RELATION#", sRelation).Replace("#VALUE#", Suchwert))
                       Else
@@ -1917,24 +1917,24 @@ Public Class frmEditQuery
                         SB.Append(sNot & SelectedFilterField.FieldName & " LIKE " & Suchwert)
                       End If
                   End Select
-                Case eDataType.Logic_Constant
+                Case eDataType.eNoValue
                   SB.Append(sNot & SelectedFilterField.FieldName)
-                Case eDataType.DateBetween
+                Case eDataType.eBetweenDate
                   SB.Append(sNot & SelectedFilterField.FieldName.Replace("#between#", "") & " BETWEEN ")
                   SB.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatDate(CDate(BetweenValue1()), _App.Database.OLEDBConnection, False) & " AND ")
                   SB.Append(NORNERIO.Standard.Components.clsGlobalFunctions.FormatDate(CDate(BetweenValue2()), _App.Database.OLEDBConnection, False))
-                Case eDataType.NumberBetween
+                Case eDataType.eBetweenInteger
                   SB.Append(sNot & SelectedFilterField.FieldName.Replace("#between#", "") & " BETWEEN " & BetweenValue1() & " AND " & BetweenValue2())
-                Case eDataType.DateValue
+                Case eDataType.eDate
                   Datum = CDate(Suchwert)
                   Select Case _App.Database.DBMS
-                    Case Enums.eDBMS.SQLServer
+                    Case Enums.eDBMS.eSQLServer
                       If NORNERIO.Standard.Components.clsGlobalFunctions.IsDateWithTime(Suchwert) Then
                         SB.Append(sNot & "CONVERT(SMALLDATETIME," & SelectedFilterField.FieldName & ")" & sRelation & "'" & Datum.ToString("dd.MM.yyyy HH:mm") & "'")
                       Else
                         SB.Append(sNot & "CONVERT(DATE," & SelectedFilterField.FieldName & ")" & sRelation & "'" & Datum.ToString("dd.MM.yyyy") & "'")
                       End If
-                    Case Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+                    Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
                       If NORNERIO.Standard.Components.clsGlobalFunctions.IsDateWithTime(Suchwert) Then
                         ' NOT is only put in front of the "=" form, because sNot is set only when
                         ' "<>" was turned into "=". The other relations never arrive with a NOT.
@@ -1983,46 +1983,46 @@ Public Class frmEditQuery
               End Select
             End If
             Select Case FilterEntity
-              Case eFilterEntity.Daten
+              Case eFilterEntity.Beobachtungen
                 SB.Append("))")
             End Select
             Return SB.ToString
 
-          Case BaseClasses.clsFilterFields.eFilterType.Filter_AufnahmeDetails
+          Case BaseClasses.clsFilterFields.eFilterType.Aufnahme_Details
             Select Case FilterEntity
-              Case eFilterEntity.Geometrie
+              Case eFilterEntity.OrteUndGebiete
                 Return ""
-              Case eFilterEntity.Daten
+              Case eFilterEntity.Beobachtungen
                 SB.Append("(tblDaten.GUID_Group IN ")
             End Select
             Select Case SelectedFilterField.DataType
-              Case eDataType.BooleanValue
+              Case eDataType.eBoolean
                 If Suchwert = "1" Then
                   SB.Append("(SELECT DISTINCT tblAufnahmeDetails.GUID_Aufnahme FROM tblAufnahmeDetails WHERE tblAufnahmeDetails.ID_Zusatzinfo=" & SelectedFilterField.ID_Field & " AND tblAufnahmeDetails.Wert LIKE '1')")
                 Else
                   SB.Append("(SELECT DISTINCT tblAufnahmeDetails.GUID_Aufnahme FROM tblAufnahmeDetails WHERE tblAufnahmeDetails.ID_Zusatzinfo=" & SelectedFilterField.ID_Field & " AND tblAufnahmeDetails.Wert LIKE '0')")
                 End If
-              Case eDataType.Int32
+              Case eDataType.eInteger
                 If Relation = "=" Then
                   SB.Append("(SELECT DISTINCT tblAufnahmeDetails.GUID_Aufnahme FROM tblAufnahmeDetails WHERE tblAufnahmeDetails.ID_Zusatzinfo=" & SelectedFilterField.ID_Field & " AND tblAufnahmeDetails.Wert LIKE '" & Suchwert & "')")
                 Else
                   SB.Append("(SELECT DISTINCT tblAufnahmeDetails.GUID_Aufnahme FROM tblAufnahmeDetails WHERE tblAufnahmeDetails.ID_Zusatzinfo=" & SelectedFilterField.ID_Field & " AND NOT tblAufnahmeDetails.Wert LIKE '" & Suchwert & "')")
                 End If
-              Case eDataType.DoubleValue
+              Case eDataType.eDouble
                 If Relation = "=" Then
                   SB.Append("(SELECT DISTINCT tblAufnahmeDetails.GUID_Aufnahme FROM tblAufnahmeDetails WHERE tblAufnahmeDetails.ID_Zusatzinfo=" & SelectedFilterField.ID_Field & " AND tblAufnahmeDetails.Wert LIKE '" & Suchwert & "')")
                 Else
                   SB.Append("(SELECT DISTINCT tblAufnahmeDetails.GUID_Aufnahme FROM tblAufnahmeDetails WHERE tblAufnahmeDetails.ID_Zusatzinfo=" & SelectedFilterField.ID_Field & " AND NOT tblAufnahmeDetails.Wert LIKE '" & Suchwert & "')")
                 End If
-              Case eDataType.TableRefValue
+              Case eDataType.eAuswahlID
                 If Relation = "=" Then
                   SB.Append("(SELECT DISTINCT tblAufnahmeDetails.GUID_Aufnahme FROM tblAufnahmeDetails WHERE tblAufnahmeDetails.ID_Zusatzinfo=" & SelectedFilterField.ID_Field & " AND tblAufnahmeDetails.ID_Referenz=" & Suchwert & ")")
                 Else
                   SB.Append("(SELECT DISTINCT tblAufnahmeDetails.GUID_Aufnahme FROM tblAufnahmeDetails WHERE tblAufnahmeDetails.ID_Zusatzinfo=" & SelectedFilterField.ID_Field & " AND NOT tblAufnahmeDetails.ID_Referenz=" & Suchwert & ")")
                 End If
-              Case eDataType.TableRefValue_String
+              Case eDataType.eAuswahlText
                 Select Case _App.Database.DBMS
-                  Case Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+                  Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
                     Select Case Relation.Trim.ToLower
                       Case "=", "*"
                         SB.Append("(SELECT DISTINCT tblAufnahmeDetails.GUID_Aufnahme FROM tblAufnahmeDetails WHERE tblAufnahmeDetails.ID_Zusatzinfo=" & SelectedFilterField.ID_Field & " AND UPPER(tblAufnahmeDetails.Wert) LIKE UPPER(" & Suchwert & "))")
@@ -2039,7 +2039,7 @@ Public Class frmEditQuery
                 End Select
               Case Else
                 Select Case _App.Database.DBMS
-                  Case Enums.eDBMS.Oracle, Enums.eDBMS.PostgreSQL
+                  Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
                     Select Case Relation.Trim.ToLower
                       Case "=", "*"
                         SB.Append("(SELECT DISTINCT tblAufnahmeDetails.GUID_Aufnahme FROM tblAufnahmeDetails WHERE tblAufnahmeDetails.ID_Zusatzinfo=" & SelectedFilterField.ID_Field & " AND UPPER(tblAufnahmeDetails.Wert) LIKE UPPER(" & Suchwert & "))")

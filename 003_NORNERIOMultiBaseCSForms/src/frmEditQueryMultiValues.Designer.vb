@@ -118,10 +118,10 @@ Partial Class frmEditQueryMultiValues
         Me.cboRelation.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboRelation.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboRelation.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboRelation.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Dropdown
+        Me.cboRelation.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboRelation.ButtonTabStop = False
         Me.cboRelation.ButtonToolTip = ""
-        Me.cboRelation.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.selectandoverwrite
+        Me.cboRelation.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboRelation.ContextMenuInt = Nothing
         Me.cboRelation.DisplayMember = ""
         Me.cboRelation.DisplayText = ""

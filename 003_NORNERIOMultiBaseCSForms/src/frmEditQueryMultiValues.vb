@@ -111,7 +111,7 @@ Public Class frmEditQueryMultiValues
             If Me.cboSuchfeld.Text.Trim = "- keine Auswahl -" Then Return False
             If Me.cboSuchfeld.Text.Trim = "" Then Return False
             Select Case FilterType
-                Case clsFilterFields.eFilterType.Tierart
+                Case clsFilterFields.eFilterType.Beobachtungen_MultiValues
                     If Not SelectedFilterField Is Nothing Then
                         ' For this filter type a selected field with ID_Field 0 counts as no
                         ' field.
@@ -235,7 +235,7 @@ Public Class frmEditQueryMultiValues
             End If
 
             Select Case FilterField.DataType
-                Case eDataType.DT_Numeric
+                Case eDataType.eDouble
                     If FilterValue = "" Then
                         If clsGlobalFunctions.IsNumber(Value) Then
                             ' Numeric fields are looked up by ID first, and then, if the value is
@@ -260,7 +260,7 @@ Public Class frmEditQueryMultiValues
                             End If
                         End If
                     End If
-                Case eDataType.DT_GUID
+                Case eDataType.eGUID
                     If FilterValue = "" Then
                         If clsGlobalFunctions.IsGUID(Value) Then
                             ' The GUID is put into the form the lookup table expects for the
@@ -284,7 +284,7 @@ Public Class frmEditQueryMultiValues
                             End If
                         End If
                     End If
-                Case eDataType.DT_Integer
+                Case eDataType.eInteger
                     If clsGlobalFunctions.IsNumber(Value) Then
                         'Genau angegebener Wert
                         FilterValue = Value.ToString
@@ -335,11 +335,11 @@ Public Class frmEditQueryMultiValues
                             End Select
                         End If
                     End If
-                Case eDataType.DT_Date
+                Case eDataType.eDate
                     ' Dates are parsed with the current culture and always stored as dd.MM.yyyy.
                     ' GetQuery later quotes them in this same format.
                     If IsDate(Value.Trim) Then FilterValue = CDate(Value.Trim).ToString("dd.MM.yyyy")
-                Case eDataType.DT_String
+                Case eDataType.eText
                     FilterValue = Value
             End Select
 
@@ -376,7 +376,7 @@ Public Class frmEditQueryMultiValues
             End If
 
             Select Case FilterField.DataType
-                Case eDataType.DT_Numeric
+                Case eDataType.eDouble
                     If FilterValue = "" Then
                         If clsGlobalFunctions.IsNumber(Value) Then
                             dr = FilterField.DataTable.Select(FilterField.ValueMember & "=" & Value.Trim)
@@ -397,7 +397,7 @@ Public Class frmEditQueryMultiValues
                             End If
                         End If
                     End If
-                Case eDataType.DT_GUID
+                Case eDataType.eGUID
                     If FilterValue = "" Then
                         If clsGlobalFunctions.IsGUID(Value) Then
                             dr = FilterField.DataTable.Select(FilterField.ValueMember & "='" & clsGlobalFunctions.FormatGUID_DataTable(Value, Application.Database.DBMS) & "'")
@@ -420,7 +420,7 @@ Public Class frmEditQueryMultiValues
                     End If
                 ' For these types the list tag already holds the stored value, so it is removed as
                 ' given.
-                Case eDataType.DT_String, eDataType.DT_Integer, eDataType.DT_Date
+                Case eDataType.eText, eDataType.eInteger, eDataType.eDate
                     FilterValue = Value
             End Select
 
@@ -521,7 +521,7 @@ Public Class frmEditQueryMultiValues
             For Each FilterValue In FilterValues
                 FilterRelation = ""
                 Select Case SelectedFilterField.DataType
-                    Case eDataType.DT_Numeric
+                    Case eDataType.eDouble
                         ' Values that are not valid for the field's type are left out of the list
                         ' but stay stored.
                         If Not clsGlobalFunctions.IsNumber(FilterValue) Then
@@ -531,17 +531,17 @@ Public Class frmEditQueryMultiValues
                             ' "Name (ValueMember: 5)".
                             DisplayValue = SelectedFilterField.GetDisplayValue(FilterValue) & " (" & SelectedFilterField.ValueMember & ": " & FilterValue & ")"
                         End If
-                    Case eDataType.DT_GUID
+                    Case eDataType.eGUID
                         If Not clsGlobalFunctions.IsGUID(FilterValue) Then
                             Continue For
                         Else
                             DisplayValue = SelectedFilterField.GetDisplayValue(FilterValue) & " (" & SelectedFilterField.ValueMember & ": " & clsGlobalFunctions.FormatGUID_Std(FilterValue) & ")"
                         End If
-                    Case eDataType.DT_Integer
+                    Case eDataType.eInteger
                         DisplayValue = FilterValue
-                    Case eDataType.DT_String
+                    Case eDataType.eText
                         DisplayValue = FilterValue
-                    Case eDataType.DT_Date
+                    Case eDataType.eDate
                         DisplayValue = FilterValue
                 End Select
 
@@ -566,23 +566,23 @@ Public Class frmEditQueryMultiValues
             Me.cboSuchfeld.Enabled = (_QueryBuilderItem Is Nothing)
 
             Select Case FilterType
-                Case clsFilterFields.eFilterType.BatBase_Tierart
+                Case clsFilterFields.eFilterType.BatBase_MultiValues
                     Me.KryptonHeader.Values.Heading = "Nach BatBase-Daten filtern"
-                Case clsFilterFields.eFilterType.ExtSys_InsightObservation
+                Case clsFilterFields.eFilterType.Beobachtungen_MultiValues
                     Me.KryptonHeader.Values.Heading = "Nach Beobachtungsdaten filtern"
             End Select
 
             If Not SelectedFilterField Is Nothing Then
                 ' The lookup button is only shown for fields that have a lookup dataset.
-                Me.cmdSearchItems.Visible = (SelectedFilterField.DatasetType > clsComboBoxDatasets.eComboDatasetTyp.Nothing)
+                Me.cmdSearchItems.Visible = (SelectedFilterField.DatasetType > clsComboBoxDatasets.eComboDatasetTyp.Unbekannt)
 
                 Select Case SelectedFilterField.DataType
                     ' Integer and date values carry their own relation signs or exact dates, so
                     ' the relation is fixed to "=".
-                    Case eDataType.DT_Integer
+                    Case eDataType.eInteger
                         Me.cboRelation.Value = "="
                         Me.cboRelation.Enabled = False
-                    Case eDataType.DT_Date
+                    Case eDataType.eDate
                         Me.cboRelation.Value = "="
                         Me.cboRelation.Enabled = False
                     Case Else
@@ -609,26 +609,26 @@ Public Class frmEditQueryMultiValues
             Dim FilterValues As List(Of String) = SelectedFilterValues
 
             Select Case SelectedFilterField.DataType
-                Case eDataType.DT_GUID
+                Case eDataType.eGUID
                     For Each FilterValue As String In FilterValues
                         If Not clsGlobalFunctions.IsGUID(FilterValue.Trim) Then Continue For
                         If ListValues.ToString.Trim <> "" Then ListValues.Append(",")
                         ListValues.Append(clsGlobalFunctions.FormatGUID(FilterValue.Trim, _App.Database.OLEDBConnection, ",", True))
                     Next
-                Case eDataType.DT_Numeric
+                Case eDataType.eDouble
                     For Each FilterValue As String In FilterValues
                         If Not clsGlobalFunctions.IsNumber(FilterValue.Trim) Then Continue For
                         If ListValues.ToString.Trim <> "" Then ListValues.Append(",")
                         ListValues.Append(FilterValue.Trim)
                     Next
-                Case eDataType.DT_Date
+                Case eDataType.eDate
                     For Each FilterValue As String In FilterValues
                         If Not IsDate(FilterValue.Trim) Then Continue For
                         If ListValues.ToString.Trim <> "" Then ListValues.Append(",")
                         ' Dates go into the IN list as quoted dd.MM.yyyy strings.
                         ListValues.Append("'" & CDate(FilterValue.Trim).ToString("dd.MM.yyyy") & "'")
                     Next
-                Case eDataType.DT_String
+                Case eDataType.eText
                     For Each FilterValue As String In FilterValues
                         ' The user enters "*" as the wildcard, and it becomes SQL "%". For
                         ' example, "Myo*" becomes "Myo%". Single quotes are doubled wherever the
@@ -642,7 +642,7 @@ Public Class frmEditQueryMultiValues
                                 ' On SQL Server both sides are upper-cased so that the wildcard
                                 ' match ignores case. Other servers get a plain LIKE.
                                 Select Case _App.Database.DBMS
-                                    Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLSERVER, NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLSERVER_2012
+                                    Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                                         ' The field expression may contain the placeholder
                                         ' #queryvalue#, and the comparison is put where it stands.
                                         ' For SQL Server, "UPPER(" opens before the field and the
@@ -665,7 +665,7 @@ Public Class frmEditQueryMultiValues
                                 'in
                                 If RelationValues.ToString.Trim <> "" Then RelationValues.Append(" OR ")
                                 Select Case _App.Database.DBMS
-                                    Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLSERVER, NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLSERVER_2012
+                                    Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                                         If SelectedFilterField.FieldName.Contains("#queryvalue#") Then
                                             RelationValues.Append("UPPER(" & SelectedFilterField.FieldName.Replace("#queryvalue#", ") LIKE UPPER('" & FilterValue.Replace("'", "''") & "')"))
                                         Else
@@ -685,7 +685,7 @@ Public Class frmEditQueryMultiValues
                             ListValues.Append("'" & FilterValue.Replace("'", "''") & "'")
                         End If
                     Next
-                Case eDataType.DT_Integer
+                Case eDataType.eInteger
                     For Each FilterValue As String In FilterValues
                         ' Integer ranges are stored as, for example, ">4 AND <11". The field name
                         ' is inserted after AND, giving ">4 AND Field <11", so that the second
@@ -774,11 +774,11 @@ Public Class frmEditQueryMultiValues
 
 #Region "Button Click"
     Private Sub cmdSearch_Click(sender As Object, e As EventArgs) Handles cmdSearchItems.Click
-        Dim SearchForm As New Standard.Components.Forms.frmListSearch("", "")
+        Dim SearchForm As New NORNERIO.Standard.Components.Forms.DevEx.frmListSearch("", "")
 
         Try
             If SelectedFilterField Is Nothing Then Exit Sub
-            If SelectedFilterField.DatasetType = clsComboBoxDatasets.eComboDatasetTyp.Nothing Then Exit Sub
+            If SelectedFilterField.DatasetType = clsComboBoxDatasets.eComboDatasetTyp.Unbekannt Then Exit Sub
 
             Me.Cursor = Cursors.WaitCursor
             Me.UseWaitCursor = True
@@ -863,28 +863,28 @@ Public Class frmEditQueryMultiValues
 
         Try
             Select Case SelectedFilterField.DataType
-                Case eDataType.DT_GUID
+                Case eDataType.eGUID
                     TitleText = "Filterwerte hinzufügen"
                     InfoText = "Fügen Sie einen oder mehrere Werte zu Ihrem Filter hinzu. " & vbCrLf & _
                                "Die einzelnen Werte müssen kommasepariert eingegeben werden." & vbCrLf & vbCrLf & _
                                "Sie können neben den konkreten Werten aus den Stammdaten von MultiBaseCS auch deren GUID's verwenden."
-                Case eDataType.DT_Numeric
+                Case eDataType.eDouble
                     TitleText = "Filterwerte hinzufügen"
                     InfoText = "Fügen Sie einen oder mehrere Werte zu Ihrem Filter hinzu. " & vbCrLf & _
                                "Die einzelnen Werte müssen kommasepariert eingegeben werden." & vbCrLf & vbCrLf & _
                                "Sie können neben den konkreten Werten aus den Stammdaten von MultiBaseCS auch deren ID's verwenden."
-                Case eDataType.DT_String
+                Case eDataType.eText
                     TitleText = "Filterwerte hinzufügen"
                     InfoText = "Fügen Sie einen oder mehrere Werte zu Ihrem Filter hinzu. " & vbCrLf & _
                                "Die einzelnen Werte müssen kommasepariert eingegeben werden." & vbCrLf & vbCrLf & _
                                "Sie können auch Wildcards (*) für Ihre Filterwerte verwenden."
-                Case eDataType.DT_Integer
+                Case eDataType.eInteger
                     TitleText = "Filterwerte hinzufügen"
                     InfoText = "Fügen Sie einen oder mehrere Werte zu Ihrem Filter hinzu. " & vbCrLf & _
                                "Die einzelnen Werte müssen kommasepariert eingegeben werden." & vbCrLf & vbCrLf & _
                                "Sie können auch Relationszeichen für Ihre Filterwerte verwenden. " & vbCrLf & _
                                "(z. B.: > 20, 20 - 50)"
-                Case eDataType.DT_Date
+                Case eDataType.eDate
                     TitleText = "Filterwerte hinzufügen"
                     InfoText = "Fügen Sie einen oder mehrere Werte zu Ihrem Filter hinzu. " & vbCrLf & _
                                "Die einzelnen Werte müssen kommasepariert eingegeben werden."

@@ -66,7 +66,7 @@ Public Class frmEditRegion
     Private ReadOnly Property CanEdit() As Boolean
         Get
             If _Region Is Nothing Then
-                If _App.User.HasRights(clsEnums.eUserRights.canAddRegion, "", , "") = False Then
+                If _App.User.HasRights(clsEnums.eUserRights.eAddNew, "", , "") = False Then
                     Me._CanEditText = "Sie besitzen keine Rechte eine neue räumliche Einheit anzulegen."
                     Return False
                 Else
@@ -248,14 +248,14 @@ Public Class frmEditRegion
             cmdOffiziell.Visible = True
             cmdOffiziell.Checked = ComponentFactory.Krypton.Toolkit.ButtonCheckState.Checked
 
-            If _App.User.HasRights(clsEnums.eUserRights.canOffiziell, , , "") = True Then
+            If _App.User.HasRights(clsEnums.eUserRights.eEditOffiziellStatus, , , "") = True Then
                 If _App.UserRights.ID_Owner = _Region.ID_Owner Then
-                    cmdOffiziell.ToolTipTitle = "Offizielles Element (" & _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.OwnerTyp, CStr(_Region.ID_Owner), clsEnums.eSprache.Deutsch) & "), hier klicken um den Status auszuschalten"
+                    cmdOffiziell.ToolTipTitle = "Offizielles Element (" & _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Owner, CStr(_Region.ID_Owner), clsEnums.eSprache.German) & "), hier klicken um den Status auszuschalten"
                 Else
-                    cmdOffiziell.ToolTipTitle = "Offizielles Element (" & _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.OwnerTyp, CStr(_Region.ID_Owner), clsEnums.eSprache.Deutsch) & ")"
+                    cmdOffiziell.ToolTipTitle = "Offizielles Element (" & _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Owner, CStr(_Region.ID_Owner), clsEnums.eSprache.German) & ")"
                 End If
             Else
-                cmdOffiziell.ToolTipTitle = "Offizielles Element (" & _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.OwnerTyp, CStr(_Region.ID_Owner), clsEnums.eSprache.Deutsch) & ")"
+                cmdOffiziell.ToolTipTitle = "Offizielles Element (" & _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Owner, CStr(_Region.ID_Owner), clsEnums.eSprache.German) & ")"
             End If
         Else
             cmdOffiziell.Visible = False
@@ -263,7 +263,7 @@ Public Class frmEditRegion
 
             ' A non-official region shows the button only to users who have an owner ID and the
             ' canOffiziell right.
-            If _App.UserRights.ID_Owner > 0 And _App.User.HasRights(clsEnums.eUserRights.canOffiziell, , , "") = True Then
+            If _App.UserRights.ID_Owner > 0 And _App.User.HasRights(clsEnums.eUserRights.eEditOffiziellStatus, , , "") = True Then
                 cmdOffiziell.ToolTipTitle = "Kein Offizielles Element, hier klicken um den Status einzuschalten"
                 cmdOffiziell.Visible = True
             End If
@@ -359,23 +359,23 @@ Public Class frmEditRegion
         Dim aFields As New List(Of String)
 
         If Control Is txtRegionstyp Then
-            If txtRegionstyp.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.RegionTyp) = False Then
+            If txtRegionstyp.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.RegionTypen) = False Then
                 aFields.Clear()
-                aFields.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.RegionTyp))
+                aFields.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.RegionTypen))
                 With txtRegionstyp
-                    .Type = FilterTextBox.eType.ListBox
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.RegionTyp), _
-                                 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.RegionTyp), _
-                                 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.RegionTyp), _
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.RegionTypen), _
+                                 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.RegionTypen), _
+                                 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.RegionTypen), _
                                  aFields)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtRegionstyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.RegionTyp)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtRegionstyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.RegionTypen)
             End If
-            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtRegionstyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.RegionTyp, sValue) = False Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtRegionstyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.RegionTyp, sValue)
+            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtRegionstyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.RegionTypen, sValue) = False Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtRegionstyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.RegionTypen, sValue)
             End If
             If txtRegionstyp.MustRefresh = True Then
                 txtRegionstyp.Refresh()
@@ -388,23 +388,23 @@ Public Class frmEditRegion
             If Trim(sValue) = "" Then
                 sValue = System.Guid.Empty.ToString
             End If
-            If txtZentrale.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Zentrale) = False Then
+            If txtZentrale.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Zentralen) = False Then
                 aFields.Clear()
-                aFields.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Zentrale))
+                aFields.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Zentralen))
                 With txtZentrale
-                    .Type = FilterTextBox.eType.ListBox
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Zentrale), _
-                                 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Zentrale), _
-                                 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Zentrale), _
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Zentralen), _
+                                 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Zentralen), _
+                                 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Zentralen), _
                                  aFields)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtZentrale.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Zentrale)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtZentrale.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Zentralen)
             End If
-            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtZentrale.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Zentrale, sValue) = False Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtZentrale.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Zentrale, sValue)
+            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtZentrale.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Zentralen, sValue) = False Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtZentrale.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Zentralen, sValue)
             End If
             If txtZentrale.MustRefresh = True Then
                 txtZentrale.Refresh()
@@ -533,7 +533,7 @@ Public Class frmEditRegion
             .GUID_Zentrale = Trim(txtZentrale.Value)
 
             ' A non-numeric type value leaves the region's existing type unchanged.
-            If IsNumber(Trim(txtRegionstyp.Value)) Then
+            If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Trim(txtRegionstyp.Value)) Then
                 .ID_Regiontyp = CInt(Trim(txtRegionstyp.Value))
             End If
 
@@ -569,7 +569,7 @@ Public Class frmEditRegion
             Me.Text = "Räumliche Einheit bearbeiten"
 
             ' Reloads the shared region list so other lists show the new or renamed region.
-            _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Regions)
+            _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Region)
 
 
         End With
@@ -590,12 +590,12 @@ Public Class frmEditRegion
         Dim Message As String = ""
 
         If _GUID_Region.Trim = "" Then
-            If _App.User.HasRights(clsEnums.eUserRights.canAddRegion, "", Message, "") = False Then
+            If _App.User.HasRights(clsEnums.eUserRights.eAddNew, "", Message, "") = False Then
                 MessageBox.Show(Message, _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Return False
             End If
         Else
-            If _App.User.HasRights(clsEnums.eUserRights.canEditRegion, _App.User.GetGUID_User(_GUID_Region, clsUser.eTableType.Regionen), Message, "") = False Then
+            If _App.User.HasRights(clsEnums.eUserRights.eEdit, _App.User.GetGUID_User(_GUID_Region, clsUser.eTableType.Regionen), Message, "") = False Then
                 MessageBox.Show(Message, _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Return False
             End If
@@ -677,7 +677,7 @@ Public Class frmEditRegion
             Exit Sub
         End If
 
-        If _App.UserRights.ID_Owner > 0 And _App.User.HasRights(clsEnums.eUserRights.canOffiziell, , , "") = True Then
+        If _App.UserRights.ID_Owner > 0 And _App.User.HasRights(clsEnums.eUserRights.eEditOffiziellStatus, , , "") = True Then
             If _Region.ID_Owner = 0 Then
                 _Region.ID_Owner = _App.UserRights.ID_Owner
                 Store()

@@ -92,11 +92,11 @@ Partial Class frmEditSammlung
         Me.txtBemerkung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBemerkung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBemerkung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Überstimmen
+        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtBemerkung.ButtonTabStop = False
         Me.txtBemerkung.ButtonToolTip = ""
         Me.txtBemerkung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Deaktiviert
+        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtBemerkung.ContextMenuInt = Nothing
         Me.txtBemerkung.DisplayMember = ""
         Me.txtBemerkung.DisplayText = ""
@@ -133,7 +133,7 @@ Partial Class frmEditSammlung
         Me.txtBemerkung.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtBemerkung.TextColor = System.Drawing.Color.Black
         Me.txtBemerkung.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBemerkung.Value = ""
         Me.txtBemerkung.ValueMember = ""
         '
@@ -154,11 +154,11 @@ Partial Class frmEditSammlung
         Me.txtSammlung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtSammlung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtSammlung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtSammlung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Überstimmen
+        Me.txtSammlung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtSammlung.ButtonTabStop = False
         Me.txtSammlung.ButtonToolTip = ""
         Me.txtSammlung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtSammlung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Deaktiviert
+        Me.txtSammlung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtSammlung.ContextMenuInt = Nothing
         Me.txtSammlung.DisplayMember = ""
         Me.txtSammlung.DisplayText = ""
@@ -195,7 +195,7 @@ Partial Class frmEditSammlung
         Me.txtSammlung.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtSammlung.TextColor = System.Drawing.Color.Black
         Me.txtSammlung.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtSammlung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtSammlung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtSammlung.Value = ""
         Me.txtSammlung.ValueMember = ""
         '
@@ -207,11 +207,11 @@ Partial Class frmEditSammlung
         Me.txtGUIDSammlung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtGUIDSammlung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtGUIDSammlung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtGUIDSammlung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Überstimmen
+        Me.txtGUIDSammlung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtGUIDSammlung.ButtonTabStop = False
         Me.txtGUIDSammlung.ButtonToolTip = ""
         Me.txtGUIDSammlung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtGUIDSammlung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Deaktiviert
+        Me.txtGUIDSammlung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtGUIDSammlung.ContextMenuInt = Nothing
         Me.txtGUIDSammlung.DisplayMember = ""
         Me.txtGUIDSammlung.DisplayText = ""
@@ -248,7 +248,7 @@ Partial Class frmEditSammlung
         Me.txtGUIDSammlung.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtGUIDSammlung.TextColor = System.Drawing.Color.Black
         Me.txtGUIDSammlung.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtGUIDSammlung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtGUIDSammlung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtGUIDSammlung.Value = ""
         Me.txtGUIDSammlung.ValueMember = ""
         '
@@ -311,7 +311,7 @@ Partial Class frmEditSammlung
         Me.txtSynchronisation.TextActiveBackColor = System.Drawing.Color.White
         Me.txtSynchronisation.TextBackColor = System.Drawing.Color.White
         Me.txtSynchronisation.Ticks = CType(0, Long)
-        Me.txtSynchronisation.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.NurAuswahl
+        Me.txtSynchronisation.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtSynchronisation.Value = ""
         Me.txtSynchronisation.VisibleColumns = CType(resources.GetObject("txtSynchronisation.VisibleColumns"), System.Collections.Generic.List(Of String))
         '

@@ -44,11 +44,11 @@ Public Class frmEditSammlung
         cmdOffiziell.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Offiziell)
 
         aExcludeCol.Clear()
-        aExcludeCol.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.LU_NoYes))
+        aExcludeCol.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Synchronisation))
         With txtSynchronisation
-            .Type = FilterTextBox.eType.NurAuswahl
+            .Type = FilterTextBox.eType.DropDownList
             .OwnerForm = ParentForm
-            .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.LU_NoYes), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.LU_NoYes), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.LU_NoYes), aExcludeCol)
+            .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Synchronisation), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Synchronisation), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Synchronisation), aExcludeCol)
             .IsShowAllIfOnlyOneLeft = True
             .Value = "0"
             .Refresh()
@@ -109,30 +109,30 @@ Public Class frmEditSammlung
 
 
         txtGUIDSammlung.IsReadOnly = True ' Wir darfen die Kennung nicht verändern!
-        Aktiv = _Sammlung.CanEdit()
+        Aktiv = _Sammlung.CanEdit("")
 
         ' An owner ID above 0 marks the record as official.
         If _Sammlung.ID_Owner > 0 Then
             cmdOffiziell.Visible = True
             cmdOffiziell.Checked = ComponentFactory.Krypton.Toolkit.ButtonCheckState.Checked
 
-            If _App.User.HasRights(clsEnums.eUserRights.WriteOffiziellMetaStruktur) Then
+            If _App.User.HasRights(clsEnums.eUserRights.eEditOffiziellStatus) Then
                 ' Only a user with the right whose own owner ID matches may clear the mark, so
                 ' only then does the tooltip offer it.
                 If _App.UserRights.ID_Owner = _Sammlung.ID_Owner Then
-                    cmdOffiziell.ToolTipTitle = "Offizielles Element (" & _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Unitist, _Sammlung.ID_Owner, clsEnums.eSprache.Deutsch) & "), hier klicken um den Status auszuschalten"
+                    cmdOffiziell.ToolTipTitle = "Offizielles Element (" & _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Owner, _Sammlung.ID_Owner, clsEnums.eSprache.German) & "), hier klicken um den Status auszuschalten"
                 Else
-                    cmdOffiziell.ToolTipTitle = "Offizielles Element (" & _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Unitist, _Sammlung.ID_Owner, clsEnums.eSprache.Deutsch) & ")"
+                    cmdOffiziell.ToolTipTitle = "Offizielles Element (" & _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Owner, _Sammlung.ID_Owner, clsEnums.eSprache.German) & ")"
                 End If
             Else
-                cmdOffiziell.ToolTipTitle = "Offizielles Element (" & _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Unitist, _Sammlung.ID_Owner, clsEnums.eSprache.Deutsch) & ")"
+                cmdOffiziell.ToolTipTitle = "Offizielles Element (" & _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Owner, _Sammlung.ID_Owner, clsEnums.eSprache.German) & ")"
             End If
         Else
             cmdOffiziell.Visible = False
             cmdOffiziell.Checked = ComponentFactory.Krypton.Toolkit.ButtonCheckState.Unchecked
             ' Marking needs both an owner ID for the user and the write right; otherwise the
             ' button stays hidden.
-            If _App.UserRights.ID_Owner > 0 And _App.User.HasRights(clsEnums.eUserRights.WriteOffiziellMetaStruktur) Then
+            If _App.UserRights.ID_Owner > 0 And _App.User.HasRights(clsEnums.eUserRights.eEditOffiziellStatus) Then
                 cmdOffiziell.ToolTipTitle = "Kein Offizielles Element, hier klicken um den Status einzuschalten"
                 cmdOffiziell.Visible = True
             End If
@@ -238,7 +238,7 @@ Public Class frmEditSammlung
         Else
             ' Toggling saves immediately, including whatever is currently typed in the other
             ' fields.
-            If _App.UserRights.ID_Owner > 0 And _App.User.HasRights(clsEnums.eUserRights.WriteOffiziellMetaStruktur) Then
+            If _App.UserRights.ID_Owner > 0 And _App.User.HasRights(clsEnums.eUserRights.eEditOffiziellStatus) Then
                 If _Sammlung.ID_Owner = 0 Then
                     _Sammlung.ID_Owner = _App.UserRights.ID_Owner
                     Store()

@@ -79,7 +79,7 @@ Partial Public Class frmEditUser
     Private Property Modus As eModus
         Get
             If _App Is Nothing Then Return eModus.UserRights
-            If _App.Version.AppType <> enumAppType_MultiBaseCS.Administration Then Return eModus.UserRights
+            If _App.Version.AppType <> clsEnums.eAppType.Server Then Return eModus.UserRights
             If Application.Optionen.UserManagementSettings.UseLogin = False Then Return eModus.UserRights
 
             ' The stored setting must be an integer string. CInt throws on anything else. When
@@ -115,11 +115,11 @@ Partial Public Class frmEditUser
             .Clear()
             ' Sorting is off, so the groups keep the order in which they are added.
             .IsSorted = False
-            .AddItem(eAdminGroups.Databaseadmin, "Datenbankadministrator")
-            .AddItem(eAdminGroups.Admin, "Administrator")
-            .AddItem(eAdminGroups.Enterer, "Erfasser")
-            .AddItem(eAdminGroups.Guest, "Gast")
-            .AddItem(eAdminGroups.WindowsUser, "Benutzerverwaltung")
+            .AddItem(clsEnums.eUserGroup.DatenbankAdmin_4, "Datenbankadministrator")
+            .AddItem(clsEnums.eUserGroup.Admin_3, "Administrator")
+            .AddItem(clsEnums.eUserGroup.Erfasser_2, "Erfasser")
+            .AddItem(clsEnums.eUserGroup.Gast_1, "Gast")
+            .AddItem(clsEnums.eUserGroup.Benutzerverwaltung_0, "Benutzerverwaltung")
         End With
 
         With cboHerkunftModus
@@ -167,7 +167,7 @@ Partial Public Class frmEditUser
         cmdModeEditLog.Visible = False
 
 
-        If _App.Version.AppType = enumAppType_MultiBaseCS.Administration Then
+        If _App.Version.AppType = clsEnums.eAppType.Server Then
             If Application.Optionen.UserManagementSettings.UseLogin = True Then
                 cmdModeRights.Visible = True
                 cmdModeLoginLog.Visible = True
@@ -201,7 +201,7 @@ Partial Public Class frmEditUser
         Dim strSQL As New StringBuilder
 
         Select Case _App.Database.DBMS
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
                 ' The ORDER BY sits inside the subquery, so the outer row filter applies to rows
                 ' already sorted by ChangeDate.
                 strSQL.Append("SELECT * FROM (" & _
@@ -215,7 +215,7 @@ Partial Public Class frmEditUser
                     "FROM tblUserLog LEFT OUTER JOIN tblUser ON tblUserLog.GUID_UserEdit=tblUser.GUID_User " & _
                     "WHERE tblUserLog.GUID_User=" & clsGlobalFunctions.FormatGUID(Me.GUID_User, _App.Database.OLEDBConnection, ",", True) & " " & _
                     "ORDER BY ChangeDate DESC) A WHERE A.ROWNUM <= 10000")
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MySQL
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eMySQL, NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                 strSQL.Append("SELECT FieldName AS FieldName, " & _
                     "ValueOld AS ValueOld, " & _
                     "ValueNew AS ValueNew, " & _
@@ -276,7 +276,7 @@ Partial Public Class frmEditUser
         Dim strSQL As New StringBuilder
 
         Select Case _App.Database.DBMS
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
                 ' The empty Aktion column is a placeholder. The loop below fills it from
                 ' ID_Action.
                 strSQL.Append("SELECT * FROM (" & _
@@ -288,7 +288,7 @@ Partial Public Class frmEditUser
                     "FROM tblUserLogin " & _
                     "WHERE GUID_User=" & clsGlobalFunctions.FormatGUID(Me.GUID_User, _App.Database.OLEDBConnection, ",", True) & " " & _
                     "ORDER BY Date_Action DESC) A WHERE A.ROWNUM <= 10000")
-            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.MySQL
+            Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eMySQL, NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                 strSQL.Append("SELECT '' AS Aktion, " & _
                     "ID_Action AS ID_Action, " & _
                     "Date_Action AS Datum, " & _

@@ -89,7 +89,7 @@ Partial Public Class frmEditUser
         ' A result above -1 means the group dictates this right: the box is set and locked. CBool
         ' maps 0 to False and any other value to True. With -1 the box stays editable and keeps
         ' the value loaded from User. The same pattern repeats for each right below.
-        Result = _App.User.GetUserGroupDefaultRightsData(UserGroup, clsEnums.eUserGroupDefaultData.Can_Disable_Herausgabe)
+        Result = _App.User.GetUserGroupDefaultRightsData(UserGroup, clsEnums.eUserGroupDefaultData.DisableHerausgabe)
         If Result > -1 Then
             chkDisableHerausgabe.Checked = CBool(Result)
             chkDisableHerausgabe.Enabled = False
@@ -130,7 +130,7 @@ Partial Public Class frmEditUser
         End If
 
 
-        Result = _App.User.GetUserGroupDefaultRightsData(UserGroup, clsEnums.eUserGroupDefaultData.FFH_Monitoring)
+        Result = _App.User.GetUserGroupDefaultRightsData(UserGroup, clsEnums.eUserGroupDefaultData.FFHMonitoring)
         If Result > -1 Then
             chkFFHMonitoring.Checked = CBool(Result)
             chkFFHMonitoring.Enabled = False
@@ -146,7 +146,7 @@ Partial Public Class frmEditUser
             chkNoIntern.Enabled = True
         End If
 
-        Result = _App.User.GetUserGroupDefaultRightsData(UserGroup, clsEnums.eUserGroupDefaultData.No_False)
+        Result = _App.User.GetUserGroupDefaultRightsData(UserGroup, clsEnums.eUserGroupDefaultData.NoFalse)
         If Result > -1 Then
             chkNoFalse.Checked = CBool(Result)
             chkNoFalse.Enabled = False
@@ -154,7 +154,7 @@ Partial Public Class frmEditUser
             chkNoFalse.Enabled = True
         End If
 
-        Result = _App.User.GetUserGroupDefaultRightsData(UserGroup, clsEnums.eUserGroupDefaultData.NurProtected)
+        Result = _App.User.GetUserGroupDefaultRightsData(UserGroup, clsEnums.eUserGroupDefaultData.OnlyProtected)
         If Result > -1 Then
             chkOnlyProtected.Checked = CBool(Result)
             chkOnlyProtected.Enabled = False
@@ -180,7 +180,7 @@ Partial Public Class frmEditUser
 
         ' For the origin mode the group default is the mode value itself, not a flag, so it is
         ' assigned directly to the combo.
-        Result = _App.User.GetUserGroupDefaultRightsData(UserGroup, clsEnums.eUserGroupDefaultData.Herkunft_Mode)
+        Result = _App.User.GetUserGroupDefaultRightsData(UserGroup, clsEnums.eUserGroupDefaultData.UseHerkuenfte)
         If Result > -1 Then
             cboHerkunftModus.IsReadOnly = True
             cboHerkunftModus.Enabled = False
@@ -191,7 +191,7 @@ Partial Public Class frmEditUser
         End If
 
 
-        If UserGroup = clsEnums.eUserGroup.Administrator Then
+        If UserGroup = clsEnums.eUserGroup.Admin_3 Then
             chkChangePWD.Enabled = False
         Else
             chkChangePWD.Enabled = True
@@ -200,7 +200,7 @@ Partial Public Class frmEditUser
 
         ' Guests always get a list limit of 100, overriding the loaded MaxListe. Origin buttons
         ' are locked, the user SQL is read-only and cannot be disabled.
-        If UserGroup = clsEnums.eUserGroup.Gast Then ''' Gast '''''''''''''''''''''
+        If UserGroup = clsEnums.eUserGroup.Gast_1 Then ''' Gast '''''''''''''''''''''
             cboListCount.Value = 100
             cboListCount.Enabled = False
             cmdHerkunftAdd.Enabled = ButtonEnabled.False
@@ -313,12 +313,12 @@ Partial Public Class frmEditUser
         ' A new form starts with correction items editable, unlike the other rights.
         chkEditKorrekturItems.Checked = True
 
-        cboHerkunftModus.Value = clsEnums.eModeHerkunft.Herkunft_Eingabe_ONLY
+        cboHerkunftModus.Value = clsEnums.eModeHerkunft.ReduceRights
         ' Defaults for a fresh form are a list limit of 10000, the group Anwender, and origins by
         ' input only.
         cboListCount.Value = 10000
 
-        cboUserGroup.Value = clsEnums.eUserGroup.Anwender
+        cboUserGroup.Value = clsEnums.eUserGroup.Erfasser_2
 
         lstHerkuenfte.Items.Clear()
 
@@ -468,17 +468,17 @@ Partial Public Class frmEditUser
     End Sub
 
     Private Sub FormFooter_HelpButtonClick() Handles FormFooter.HelpButtonClick
-        _App.System.ShowHelp(clsEnums.eHelpContext.ManageUsers, "")
+        _App.System.ShowHelp(clsEnums.eHelpContext.Benutzerverwaltung, "")
     End Sub
 
     Private Sub frmEditUser_HelpButtonClicked(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.HelpButtonClicked
-        _App.System.ShowHelp(clsEnums.eHelpContext.ManageUsers, "")
+        _App.System.ShowHelp(clsEnums.eHelpContext.Benutzerverwaltung, "")
     End Sub
 
 #Region "Herkunftsorte"
     Private Sub cmdHerkunftAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdHerkunftAdd.Click
 
-        Dim frmDialog As New frmListSearch
+        Dim frmDialog As New NORNERIO.Standard.Components.Forms.DevEx.frmListSearch
         Dim lstColumns As New List(Of String)
         Dim EmptyHerkunftText As String = ""
 
@@ -515,7 +515,7 @@ Partial Public Class frmEditUser
             ' For the two MariaDB variants the excluded GUID list is passed with its braces
             ' removed. Other DBMS get the list unchanged.
             Select Case Application.Database.DBMS
-                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Warzone_MariaDB, NORNERIO.Standard.BaseClasses.Enums.eDBMS.FlaFoma_MariaDB
+                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eMySQL, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eMySQL
                     .Exclude = User.Herkunft_GUID_Herkunft_IN_SQL.Replace("{", "").Replace("}", "").Trim
                 Case Else
                     .Exclude = User.Herkunft_GUID_Herkunft_IN_SQL
@@ -610,7 +610,7 @@ Partial Public Class frmEditUser
                         ' Marks the account as a public-directory user. From now on the name is
                         ' read-only and the cmdOffiziell button is shown.
                         .ID_Owner = 1511
-                        .Flag_Deleted = False
+                        ' set aside: .Flag_Deleted = False (clsUser has no Flag_Deleted; a new user is not deleted anyway)
                     End With
 
                     Header.Values.Heading = "Benutzer hinzufügen"

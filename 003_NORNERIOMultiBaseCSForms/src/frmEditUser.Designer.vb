@@ -333,12 +333,12 @@ Partial Class frmEditUser
         Me.cboHerkunftModus.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboHerkunftModus.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboHerkunftModus.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboHerkunftModus.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.cboHerkunftModus.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboHerkunftModus.ButtonImageUser = Nothing
         Me.cboHerkunftModus.ButtonTabStop = False
         Me.cboHerkunftModus.ButtonToolTip = ""
         Me.cboHerkunftModus.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboHerkunftModus.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Textbox
+        Me.cboHerkunftModus.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboHerkunftModus.ContextMenuInt = Nothing
         Me.cboHerkunftModus.DisplayMember = ""
         Me.cboHerkunftModus.DisplayText = ""
@@ -385,7 +385,7 @@ Partial Class frmEditUser
         Me.cboHerkunftModus.TextColor = System.Drawing.Color.Black
         Me.cboHerkunftModus.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboHerkunftModus.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboHerkunftModus.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.cboHerkunftModus.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboHerkunftModus.Value = ""
         Me.cboHerkunftModus.ValueMember = ""
         '
@@ -397,12 +397,12 @@ Partial Class frmEditUser
         Me.cboListCount.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboListCount.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboListCount.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboListCount.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.cboListCount.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboListCount.ButtonImageUser = Nothing
         Me.cboListCount.ButtonTabStop = False
         Me.cboListCount.ButtonToolTip = ""
         Me.cboListCount.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboListCount.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Textbox
+        Me.cboListCount.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboListCount.ContextMenuInt = Nothing
         Me.cboListCount.DisplayMember = ""
         Me.cboListCount.DisplayText = ""
@@ -449,7 +449,7 @@ Partial Class frmEditUser
         Me.cboListCount.TextColor = System.Drawing.Color.Black
         Me.cboListCount.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboListCount.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboListCount.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.cboListCount.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboListCount.Value = ""
         Me.cboListCount.ValueMember = ""
         '
@@ -542,7 +542,7 @@ Partial Class frmEditUser
         Me.GridGroupingControlLoginLogs.ColumnMinWidth = 100
         Me.GridGroupingControlLoginLogs.Dock = System.Windows.Forms.DockStyle.Fill
         Me.GridGroupingControlLoginLogs.ExcludeColumns = CType(resources.GetObject("GridGroupingControlLoginLogs.ExcludeColumns"), System.Collections.Generic.List(Of String))
-        Me.GridGroupingControlLoginLogs.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.NumericDesignClassic
+        Me.GridGroupingControlLoginLogs.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.Simple
         Me.GridGroupingControlLoginLogs.HeaderTextColor = System.Drawing.Color.Black
         Me.GridGroupingControlLoginLogs.InternContextmenuOnHeaders_Enabled = False
         Me.GridGroupingControlLoginLogs.InternContextmenuOnHeaders_ShowColumnSchema = False
@@ -563,8 +563,8 @@ Partial Class frmEditUser
         Me.GridGroupingControlLoginLogs.IsUseGridLines = False
         Me.GridGroupingControlLoginLogs.IsUseInternColumnRemove = False
         Me.GridGroupingControlLoginLogs.IsUseInternColumnSelection = False
-        Me.GridGroupingControlLoginLogs.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.Cursive
-        Me.GridGroupingControlLoginLogs.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.Normal
+        Me.GridGroupingControlLoginLogs.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.[Default]
+        Me.GridGroupingControlLoginLogs.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.[Default]
         Me.GridGroupingControlLoginLogs.Location = New System.Drawing.Point(0, 0)
         Me.GridGroupingControlLoginLogs.MaxRowsFilterBar = 50000
         Me.GridGroupingControlLoginLogs.MultiSelect = True
@@ -611,7 +611,7 @@ Partial Class frmEditUser
         Me.GridGroupingControlEditLogs.ColumnMinWidth = 100
         Me.GridGroupingControlEditLogs.Dock = System.Windows.Forms.DockStyle.Fill
         Me.GridGroupingControlEditLogs.ExcludeColumns = CType(resources.GetObject("GridGroupingControlEditLogs.ExcludeColumns"), System.Collections.Generic.List(Of String))
-        Me.GridGroupingControlEditLogs.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.NumericDesignClassic
+        Me.GridGroupingControlEditLogs.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.Simple
         Me.GridGroupingControlEditLogs.HeaderTextColor = System.Drawing.Color.Black
         Me.GridGroupingControlEditLogs.InternContextmenuOnHeaders_Enabled = False
         Me.GridGroupingControlEditLogs.InternContextmenuOnHeaders_ShowColumnSchema = False
@@ -632,8 +632,8 @@ Partial Class frmEditUser
         Me.GridGroupingControlEditLogs.IsUseGridLines = False
         Me.GridGroupingControlEditLogs.IsUseInternColumnRemove = False
         Me.GridGroupingControlEditLogs.IsUseInternColumnSelection = False
-        Me.GridGroupingControlEditLogs.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.Cursive
-        Me.GridGroupingControlEditLogs.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.Normal
+        Me.GridGroupingControlEditLogs.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.[Default]
+        Me.GridGroupingControlEditLogs.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.[Default]
         Me.GridGroupingControlEditLogs.Location = New System.Drawing.Point(0, 0)
         Me.GridGroupingControlEditLogs.MaxRowsFilterBar = 50000
         Me.GridGroupingControlEditLogs.MultiSelect = True
@@ -711,12 +711,12 @@ Partial Class frmEditUser
         Me.txtUserSQL.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtUserSQL.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtUserSQL.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtUserSQL.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtUserSQL.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtUserSQL.ButtonImageUser = Nothing
         Me.txtUserSQL.ButtonTabStop = False
         Me.txtUserSQL.ButtonToolTip = ""
         Me.txtUserSQL.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtUserSQL.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Textbox
+        Me.txtUserSQL.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtUserSQL.ContextMenuInt = Nothing
         Me.txtUserSQL.DisplayMember = ""
         Me.txtUserSQL.DisplayText = ""
@@ -764,7 +764,7 @@ Partial Class frmEditUser
         Me.txtUserSQL.TextColor = System.Drawing.Color.Black
         Me.txtUserSQL.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtUserSQL.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtUserSQL.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtUserSQL.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtUserSQL.Value = ""
         Me.txtUserSQL.ValueMember = ""
         '
@@ -823,12 +823,12 @@ Partial Class frmEditUser
         Me.txtKennwort1.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtKennwort1.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtKennwort1.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtKennwort1.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtKennwort1.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtKennwort1.ButtonImageUser = Nothing
         Me.txtKennwort1.ButtonTabStop = False
         Me.txtKennwort1.ButtonToolTip = "Kennwort anzeigen"
         Me.txtKennwort1.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtKennwort1.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Textbox
+        Me.txtKennwort1.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtKennwort1.ContextMenuInt = Nothing
         Me.txtKennwort1.DisplayMember = ""
         Me.txtKennwort1.DisplayText = ""
@@ -888,12 +888,12 @@ Partial Class frmEditUser
         Me.txtKennwort2.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtKennwort2.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtKennwort2.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtKennwort2.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtKennwort2.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtKennwort2.ButtonImageUser = Nothing
         Me.txtKennwort2.ButtonTabStop = False
         Me.txtKennwort2.ButtonToolTip = "Kennwort anzeigen"
         Me.txtKennwort2.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtKennwort2.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Textbox
+        Me.txtKennwort2.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtKennwort2.ContextMenuInt = Nothing
         Me.txtKennwort2.DisplayMember = ""
         Me.txtKennwort2.DisplayText = ""
@@ -1003,12 +1003,12 @@ Partial Class frmEditUser
         Me.txtUserName.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtUserName.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtUserName.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtUserName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtUserName.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtUserName.ButtonImageUser = Nothing
         Me.txtUserName.ButtonTabStop = False
         Me.txtUserName.ButtonToolTip = ""
         Me.txtUserName.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtUserName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Textbox
+        Me.txtUserName.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtUserName.ContextMenuInt = Nothing
         Me.txtUserName.DisplayMember = ""
         Me.txtUserName.DisplayText = ""
@@ -1055,7 +1055,7 @@ Partial Class frmEditUser
         Me.txtUserName.TextColor = System.Drawing.Color.Black
         Me.txtUserName.TextReadOnlyBackColor = System.Drawing.Color.White
         Me.txtUserName.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtUserName.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtUserName.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtUserName.Value = ""
         Me.txtUserName.ValueMember = ""
         '
@@ -1067,12 +1067,12 @@ Partial Class frmEditUser
         Me.txtLogin.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtLogin.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtLogin.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtLogin.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtLogin.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtLogin.ButtonImageUser = Nothing
         Me.txtLogin.ButtonTabStop = False
         Me.txtLogin.ButtonToolTip = ""
         Me.txtLogin.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtLogin.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Textbox
+        Me.txtLogin.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtLogin.ContextMenuInt = Nothing
         Me.txtLogin.DisplayMember = ""
         Me.txtLogin.DisplayText = ""
@@ -1119,7 +1119,7 @@ Partial Class frmEditUser
         Me.txtLogin.TextColor = System.Drawing.Color.Black
         Me.txtLogin.TextReadOnlyBackColor = System.Drawing.Color.White
         Me.txtLogin.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtLogin.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtLogin.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtLogin.Value = ""
         Me.txtLogin.ValueMember = ""
         '
@@ -1131,12 +1131,12 @@ Partial Class frmEditUser
         Me.txtDomainUser.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtDomainUser.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtDomainUser.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtDomainUser.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtDomainUser.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtDomainUser.ButtonImageUser = Nothing
         Me.txtDomainUser.ButtonTabStop = False
         Me.txtDomainUser.ButtonToolTip = "Windows-Benutzer zuordnen..."
         Me.txtDomainUser.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtDomainUser.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Textbox
+        Me.txtDomainUser.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtDomainUser.ContextMenuInt = Nothing
         Me.txtDomainUser.DisplayMember = ""
         Me.txtDomainUser.DisplayText = ""
@@ -1183,7 +1183,7 @@ Partial Class frmEditUser
         Me.txtDomainUser.TextColor = System.Drawing.Color.Black
         Me.txtDomainUser.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtDomainUser.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtDomainUser.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtDomainUser.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtDomainUser.Value = ""
         Me.txtDomainUser.ValueMember = ""
         '
@@ -1195,12 +1195,12 @@ Partial Class frmEditUser
         Me.txtAbteilung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAbteilung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAbteilung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAbteilung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtAbteilung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAbteilung.ButtonImageUser = Nothing
         Me.txtAbteilung.ButtonTabStop = False
         Me.txtAbteilung.ButtonToolTip = ""
         Me.txtAbteilung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAbteilung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Textbox
+        Me.txtAbteilung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtAbteilung.ContextMenuInt = Nothing
         Me.txtAbteilung.DisplayMember = ""
         Me.txtAbteilung.DisplayText = ""
@@ -1247,7 +1247,7 @@ Partial Class frmEditUser
         Me.txtAbteilung.TextColor = System.Drawing.Color.Black
         Me.txtAbteilung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAbteilung.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtAbteilung.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtAbteilung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAbteilung.Value = ""
         Me.txtAbteilung.ValueMember = ""
         '
@@ -1259,12 +1259,12 @@ Partial Class frmEditUser
         Me.txteMail.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txteMail.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txteMail.BackGroundColor = System.Drawing.Color.Empty
-        Me.txteMail.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txteMail.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txteMail.ButtonImageUser = Nothing
         Me.txteMail.ButtonTabStop = False
         Me.txteMail.ButtonToolTip = ""
         Me.txteMail.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txteMail.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Textbox
+        Me.txteMail.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txteMail.ContextMenuInt = Nothing
         Me.txteMail.DisplayMember = ""
         Me.txteMail.DisplayText = ""
@@ -1311,7 +1311,7 @@ Partial Class frmEditUser
         Me.txteMail.TextColor = System.Drawing.Color.Black
         Me.txteMail.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txteMail.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txteMail.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txteMail.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txteMail.Value = ""
         Me.txteMail.ValueMember = ""
         '
@@ -1323,12 +1323,12 @@ Partial Class frmEditUser
         Me.txtTelefon.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtTelefon.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtTelefon.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtTelefon.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtTelefon.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtTelefon.ButtonImageUser = Nothing
         Me.txtTelefon.ButtonTabStop = False
         Me.txtTelefon.ButtonToolTip = ""
         Me.txtTelefon.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtTelefon.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Textbox
+        Me.txtTelefon.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtTelefon.ContextMenuInt = Nothing
         Me.txtTelefon.DisplayMember = ""
         Me.txtTelefon.DisplayText = ""
@@ -1375,7 +1375,7 @@ Partial Class frmEditUser
         Me.txtTelefon.TextColor = System.Drawing.Color.Black
         Me.txtTelefon.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtTelefon.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtTelefon.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtTelefon.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtTelefon.Value = ""
         Me.txtTelefon.ValueMember = ""
         '
@@ -1387,12 +1387,12 @@ Partial Class frmEditUser
         Me.cboUserGroup.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboUserGroup.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboUserGroup.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboUserGroup.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.cboUserGroup.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboUserGroup.ButtonImageUser = Nothing
         Me.cboUserGroup.ButtonTabStop = False
         Me.cboUserGroup.ButtonToolTip = ""
         Me.cboUserGroup.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboUserGroup.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Textbox
+        Me.cboUserGroup.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboUserGroup.ContextMenuInt = Nothing
         Me.cboUserGroup.DisplayMember = ""
         Me.cboUserGroup.DisplayText = ""
@@ -1439,7 +1439,7 @@ Partial Class frmEditUser
         Me.cboUserGroup.TextColor = System.Drawing.Color.Black
         Me.cboUserGroup.TextReadOnlyBackColor = System.Drawing.Color.White
         Me.cboUserGroup.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.cboUserGroup.Type = NORNERIO.Standard.Controls.Eingabe.eType.ComboBox
+        Me.cboUserGroup.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.cboUserGroup.Value = ""
         Me.cboUserGroup.ValueMember = ""
         '

@@ -88,11 +88,11 @@ Partial Class frmEditUserSQL
         Me.txtBezeichnung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBezeichnung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBezeichnung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBezeichnung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ohne
+        Me.txtBezeichnung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtBezeichnung.ButtonTabStop = False
         Me.txtBezeichnung.ButtonToolTip = ""
         Me.txtBezeichnung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBezeichnung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.TrennerAusTags
+        Me.txtBezeichnung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtBezeichnung.ContextMenuInt = Nothing
         Me.txtBezeichnung.DisplayMember = ""
         Me.txtBezeichnung.DisplayText = ""
@@ -129,7 +129,7 @@ Partial Class frmEditUserSQL
         Me.txtBezeichnung.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtBezeichnung.TextColor = System.Drawing.Color.Black
         Me.txtBezeichnung.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtBezeichnung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtBezeichnung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBezeichnung.Value = ""
         Me.txtBezeichnung.ValueMember = ""
         '
@@ -141,11 +141,11 @@ Partial Class frmEditUserSQL
         Me.cboTableType.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboTableType.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboTableType.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboTableType.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ohne
+        Me.cboTableType.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboTableType.ButtonTabStop = False
         Me.cboTableType.ButtonToolTip = ""
         Me.cboTableType.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboTableType.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.TrennerAusTags
+        Me.cboTableType.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.cboTableType.ContextMenuInt = Nothing
         Me.cboTableType.DisplayMember = ""
         Me.cboTableType.DisplayText = ""
@@ -182,7 +182,7 @@ Partial Class frmEditUserSQL
         Me.cboTableType.TextBackColor = System.Drawing.Color.White
         Me.cboTableType.TextColor = System.Drawing.Color.Black
         Me.cboTableType.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboTableType.Type = NORNERIO.Standard.Controls.Eingabe.eType.List
+        Me.cboTableType.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboTableType.Value = ""
         Me.cboTableType.ValueMember = ""
         '
@@ -195,11 +195,11 @@ Partial Class frmEditUserSQL
         Me.txtSQLStatement.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtSQLStatement.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtSQLStatement.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtSQLStatement.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ohne
+        Me.txtSQLStatement.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtSQLStatement.ButtonTabStop = False
         Me.txtSQLStatement.ButtonToolTip = ""
         Me.txtSQLStatement.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtSQLStatement.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.TrennerAusTags
+        Me.txtSQLStatement.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtSQLStatement.ContextMenuInt = Nothing
         Me.txtSQLStatement.DisplayMember = ""
         Me.txtSQLStatement.DisplayText = ""
@@ -236,7 +236,7 @@ Partial Class frmEditUserSQL
         Me.txtSQLStatement.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtSQLStatement.TextColor = System.Drawing.Color.Black
         Me.txtSQLStatement.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtSQLStatement.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtSQLStatement.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtSQLStatement.Value = ""
         Me.txtSQLStatement.ValueMember = ""
         '
@@ -248,11 +248,11 @@ Partial Class frmEditUserSQL
         Me.txtBeschreibung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBeschreibung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBeschreibung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBeschreibung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ohne
+        Me.txtBeschreibung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtBeschreibung.ButtonTabStop = False
         Me.txtBeschreibung.ButtonToolTip = ""
         Me.txtBeschreibung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBeschreibung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.TrennerAusTags
+        Me.txtBeschreibung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtBeschreibung.ContextMenuInt = Nothing
         Me.txtBeschreibung.DisplayMember = ""
         Me.txtBeschreibung.DisplayText = ""
@@ -289,7 +289,7 @@ Partial Class frmEditUserSQL
         Me.txtBeschreibung.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtBeschreibung.TextColor = System.Drawing.Color.Black
         Me.txtBeschreibung.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtBeschreibung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtBeschreibung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBeschreibung.Value = ""
         Me.txtBeschreibung.ValueMember = ""
         '
@@ -299,11 +299,11 @@ Partial Class frmEditUserSQL
         Me.txtIDSQL.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtIDSQL.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtIDSQL.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtIDSQL.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.ohne
+        Me.txtIDSQL.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtIDSQL.ButtonTabStop = False
         Me.txtIDSQL.ButtonToolTip = ""
         Me.txtIDSQL.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtIDSQL.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.TrennerAusTags
+        Me.txtIDSQL.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtIDSQL.ContextMenuInt = Nothing
         Me.txtIDSQL.DisplayMember = ""
         Me.txtIDSQL.DisplayText = ""
@@ -340,7 +340,7 @@ Partial Class frmEditUserSQL
         Me.txtIDSQL.TextBackColor = System.Drawing.SystemColors.ControlLightLight
         Me.txtIDSQL.TextColor = System.Drawing.Color.Black
         Me.txtIDSQL.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtIDSQL.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtIDSQL.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtIDSQL.Value = ""
         Me.txtIDSQL.ValueMember = ""
         '

@@ -19,10 +19,10 @@ Public Class frmEditUserSQL
     Private Sub FillCombos()
 
         cboTableType.Clear()
-        cboTableType.AddItem(BaseClasses.clsEnums.eUserSQLTableType.MessdatenTable, "Beobachtungsdaten", "", Nothing)
-        cboTableType.AddItem(BaseClasses.clsEnums.eUserSQLTableType.ArtenTable, "Stammdaten (Arten)", "", Nothing)
-        cboTableType.AddItem(BaseClasses.clsEnums.eUserSQLTableType.BeobachterTable, "Stammdaten (Beobachter)", "", Nothing)
-        cboTableType.AddItem(BaseClasses.clsEnums.eUserSQLTableType.OrteTable, "Orte und Gebiete", "", Nothing)
+        cboTableType.AddItem(BaseClasses.clsEnums.eUserSQLTableType.tblDaten, "Beobachtungsdaten", "", Nothing)
+        cboTableType.AddItem(BaseClasses.clsEnums.eUserSQLTableType.tblMasterData_Arten, "Stammdaten (Arten)", "", Nothing)
+        cboTableType.AddItem(BaseClasses.clsEnums.eUserSQLTableType.tblMasterData_Beobachter, "Stammdaten (Beobachter)", "", Nothing)
+        cboTableType.AddItem(BaseClasses.clsEnums.eUserSQLTableType.tblOrte, "Orte und Gebiete", "", Nothing)
 
     End Sub
 
@@ -32,7 +32,7 @@ Public Class frmEditUserSQL
             _UserSQL = New BaseClasses.clsUserSQL(Application)
             ClearData()
             FillCombos()
-            cboTableType.Value = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eUserSQLTableType.MessdatenTable
+            cboTableType.Value = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eUserSQLTableType.tblDaten
         Else
             _UserSQL = New BaseClasses.clsUserSQL(Application, ID_SQL)
             ClearData()
@@ -61,7 +61,7 @@ Public Class frmEditUserSQL
         Else    'Vorhandenen Datensatz anzeigen
             ' Only the owner or a root user may edit; anyone else falls to the read-only branch.
             If _UserSQL.ID_User = Application.User.ID_User _
-                        Or Application.User.UserGroup = BaseClasses.clsEnums.eUserGroup.Root Then    'Eigenes Statement oder Root
+                        Or Application.User.UserGroup = BaseClasses.clsEnums.eUserGroup.DatenbankAdmin_4 Then    'Eigenes Statement oder Root
                 Header.Values.Heading = "SQL-Statement bearbeiten"
                 cboTableType.Focus()
             Else    'Fremdes Statement:
@@ -86,7 +86,7 @@ Public Class frmEditUserSQL
         txtBeschreibung.Value = ""
         txtIDSQL.Value = ""
         txtBezeichnung.Value = ""
-        cboTableType.Value = BaseClasses.clsEnums.eUserSQLTableType.MessdatenTable
+        cboTableType.Value = BaseClasses.clsEnums.eUserSQLTableType.tblDaten
 
     End Sub
 

@@ -128,11 +128,11 @@ Partial Class frmEditZentrale
         Me.txtKontakt.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtKontakt.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtKontakt.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtKontakt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Dateiauswahl
+        Me.txtKontakt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtKontakt.ButtonTabStop = False
         Me.txtKontakt.ButtonToolTip = ""
         Me.txtKontakt.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtKontakt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.SingleValue
+        Me.txtKontakt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtKontakt.ContextMenuInt = Nothing
         Me.txtKontakt.DisplayMember = ""
         Me.txtKontakt.DisplayText = ""
@@ -171,7 +171,7 @@ Partial Class frmEditZentrale
         Me.txtKontakt.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtKontakt.TextColor = System.Drawing.Color.Black
         Me.txtKontakt.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtKontakt.Type = NORNERIO.Standard.Controls.Eingabe.eType.Eingabe
+        Me.txtKontakt.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtKontakt.Value = ""
         Me.txtKontakt.ValueMember = ""
         '
@@ -183,11 +183,11 @@ Partial Class frmEditZentrale
         Me.txtFax.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtFax.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtFax.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtFax.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Dateiauswahl
+        Me.txtFax.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtFax.ButtonTabStop = False
         Me.txtFax.ButtonToolTip = ""
         Me.txtFax.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtFax.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.SingleValue
+        Me.txtFax.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtFax.ContextMenuInt = Nothing
         Me.txtFax.DisplayMember = ""
         Me.txtFax.DisplayText = ""
@@ -226,7 +226,7 @@ Partial Class frmEditZentrale
         Me.txtFax.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtFax.TextColor = System.Drawing.Color.Black
         Me.txtFax.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtFax.Type = NORNERIO.Standard.Controls.Eingabe.eType.Eingabe
+        Me.txtFax.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtFax.Value = ""
         Me.txtFax.ValueMember = ""
         '
@@ -238,11 +238,11 @@ Partial Class frmEditZentrale
         Me.txtKuerzel.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtKuerzel.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtKuerzel.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtKuerzel.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Dateiauswahl
+        Me.txtKuerzel.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtKuerzel.ButtonTabStop = False
         Me.txtKuerzel.ButtonToolTip = ""
         Me.txtKuerzel.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
-        Me.txtKuerzel.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.SingleValue
+        Me.txtKuerzel.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtKuerzel.ContextMenuInt = Nothing
         Me.txtKuerzel.DisplayMember = ""
         Me.txtKuerzel.DisplayText = ""
@@ -281,7 +281,7 @@ Partial Class frmEditZentrale
         Me.txtKuerzel.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtKuerzel.TextColor = System.Drawing.Color.Black
         Me.txtKuerzel.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtKuerzel.Type = NORNERIO.Standard.Controls.Eingabe.eType.Eingabe
+        Me.txtKuerzel.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtKuerzel.Value = ""
         Me.txtKuerzel.ValueMember = ""
         '
@@ -293,11 +293,11 @@ Partial Class frmEditZentrale
         Me.txtNamenszusatz.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtNamenszusatz.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtNamenszusatz.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtNamenszusatz.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Dateiauswahl
+        Me.txtNamenszusatz.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtNamenszusatz.ButtonTabStop = False
         Me.txtNamenszusatz.ButtonToolTip = ""
         Me.txtNamenszusatz.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtNamenszusatz.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.SingleValue
+        Me.txtNamenszusatz.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtNamenszusatz.ContextMenuInt = Nothing
         Me.txtNamenszusatz.DisplayMember = ""
         Me.txtNamenszusatz.DisplayText = ""
@@ -336,7 +336,7 @@ Partial Class frmEditZentrale
         Me.txtNamenszusatz.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtNamenszusatz.TextColor = System.Drawing.Color.Black
         Me.txtNamenszusatz.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtNamenszusatz.Type = NORNERIO.Standard.Controls.Eingabe.eType.Eingabe
+        Me.txtNamenszusatz.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtNamenszusatz.Value = ""
         Me.txtNamenszusatz.ValueMember = ""
         '
@@ -346,11 +346,11 @@ Partial Class frmEditZentrale
         Me.txtPLZ.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtPLZ.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtPLZ.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtPLZ.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Dateiauswahl
+        Me.txtPLZ.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtPLZ.ButtonTabStop = False
         Me.txtPLZ.ButtonToolTip = ""
         Me.txtPLZ.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtPLZ.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.SingleValue
+        Me.txtPLZ.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtPLZ.ContextMenuInt = Nothing
         Me.txtPLZ.DisplayMember = ""
         Me.txtPLZ.DisplayText = ""
@@ -389,7 +389,7 @@ Partial Class frmEditZentrale
         Me.txtPLZ.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtPLZ.TextColor = System.Drawing.Color.Black
         Me.txtPLZ.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtPLZ.Type = NORNERIO.Standard.Controls.Eingabe.eType.Eingabe
+        Me.txtPLZ.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtPLZ.Value = ""
         Me.txtPLZ.ValueMember = ""
         '
@@ -401,11 +401,11 @@ Partial Class frmEditZentrale
         Me.txteMail.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txteMail.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txteMail.BackGroundColor = System.Drawing.Color.Empty
-        Me.txteMail.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Dateiauswahl
+        Me.txteMail.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txteMail.ButtonTabStop = False
         Me.txteMail.ButtonToolTip = ""
         Me.txteMail.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txteMail.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.SingleValue
+        Me.txteMail.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txteMail.ContextMenuInt = Nothing
         Me.txteMail.DisplayMember = ""
         Me.txteMail.DisplayText = ""
@@ -444,7 +444,7 @@ Partial Class frmEditZentrale
         Me.txteMail.TextBackColor = System.Drawing.SystemColors.Window
         Me.txteMail.TextColor = System.Drawing.Color.Black
         Me.txteMail.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txteMail.Type = NORNERIO.Standard.Controls.Eingabe.eType.Eingabe
+        Me.txteMail.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txteMail.Value = ""
         Me.txteMail.ValueMember = ""
         '
@@ -456,11 +456,11 @@ Partial Class frmEditZentrale
         Me.txtMobiltelefon.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtMobiltelefon.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtMobiltelefon.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtMobiltelefon.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Dateiauswahl
+        Me.txtMobiltelefon.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtMobiltelefon.ButtonTabStop = False
         Me.txtMobiltelefon.ButtonToolTip = ""
         Me.txtMobiltelefon.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtMobiltelefon.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.SingleValue
+        Me.txtMobiltelefon.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtMobiltelefon.ContextMenuInt = Nothing
         Me.txtMobiltelefon.DisplayMember = ""
         Me.txtMobiltelefon.DisplayText = ""
@@ -499,7 +499,7 @@ Partial Class frmEditZentrale
         Me.txtMobiltelefon.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtMobiltelefon.TextColor = System.Drawing.Color.Black
         Me.txtMobiltelefon.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtMobiltelefon.Type = NORNERIO.Standard.Controls.Eingabe.eType.Eingabe
+        Me.txtMobiltelefon.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtMobiltelefon.Value = ""
         Me.txtMobiltelefon.ValueMember = ""
         '
@@ -511,11 +511,11 @@ Partial Class frmEditZentrale
         Me.txtTelefon.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtTelefon.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtTelefon.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtTelefon.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Dateiauswahl
+        Me.txtTelefon.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtTelefon.ButtonTabStop = False
         Me.txtTelefon.ButtonToolTip = ""
         Me.txtTelefon.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtTelefon.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.SingleValue
+        Me.txtTelefon.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtTelefon.ContextMenuInt = Nothing
         Me.txtTelefon.DisplayMember = ""
         Me.txtTelefon.DisplayText = ""
@@ -554,7 +554,7 @@ Partial Class frmEditZentrale
         Me.txtTelefon.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtTelefon.TextColor = System.Drawing.Color.Black
         Me.txtTelefon.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtTelefon.Type = NORNERIO.Standard.Controls.Eingabe.eType.Eingabe
+        Me.txtTelefon.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtTelefon.Value = ""
         Me.txtTelefon.ValueMember = ""
         '
@@ -566,11 +566,11 @@ Partial Class frmEditZentrale
         Me.txtStrasse.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtStrasse.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtStrasse.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtStrasse.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Dateiauswahl
+        Me.txtStrasse.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtStrasse.ButtonTabStop = False
         Me.txtStrasse.ButtonToolTip = ""
         Me.txtStrasse.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtStrasse.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.SingleValue
+        Me.txtStrasse.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtStrasse.ContextMenuInt = Nothing
         Me.txtStrasse.DisplayMember = ""
         Me.txtStrasse.DisplayText = ""
@@ -609,7 +609,7 @@ Partial Class frmEditZentrale
         Me.txtStrasse.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtStrasse.TextColor = System.Drawing.Color.Black
         Me.txtStrasse.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtStrasse.Type = NORNERIO.Standard.Controls.Eingabe.eType.Eingabe
+        Me.txtStrasse.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtStrasse.Value = ""
         Me.txtStrasse.ValueMember = ""
         '
@@ -621,11 +621,11 @@ Partial Class frmEditZentrale
         Me.txtOrt.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtOrt.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtOrt.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtOrt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Dateiauswahl
+        Me.txtOrt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtOrt.ButtonTabStop = False
         Me.txtOrt.ButtonToolTip = ""
         Me.txtOrt.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtOrt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.SingleValue
+        Me.txtOrt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtOrt.ContextMenuInt = Nothing
         Me.txtOrt.DisplayMember = ""
         Me.txtOrt.DisplayText = ""
@@ -664,7 +664,7 @@ Partial Class frmEditZentrale
         Me.txtOrt.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtOrt.TextColor = System.Drawing.Color.Black
         Me.txtOrt.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtOrt.Type = NORNERIO.Standard.Controls.Eingabe.eType.Eingabe
+        Me.txtOrt.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtOrt.Value = ""
         Me.txtOrt.ValueMember = ""
         '
@@ -684,11 +684,11 @@ Partial Class frmEditZentrale
         Me.txtBeringungszentrale.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBeringungszentrale.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBeringungszentrale.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBeringungszentrale.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Dateiauswahl
+        Me.txtBeringungszentrale.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtBeringungszentrale.ButtonTabStop = False
         Me.txtBeringungszentrale.ButtonToolTip = ""
         Me.txtBeringungszentrale.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBeringungszentrale.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.SingleValue
+        Me.txtBeringungszentrale.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtBeringungszentrale.ContextMenuInt = Nothing
         Me.txtBeringungszentrale.DisplayMember = ""
         Me.txtBeringungszentrale.DisplayText = ""
@@ -727,7 +727,7 @@ Partial Class frmEditZentrale
         Me.txtBeringungszentrale.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtBeringungszentrale.TextColor = System.Drawing.Color.Black
         Me.txtBeringungszentrale.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtBeringungszentrale.Type = NORNERIO.Standard.Controls.Eingabe.eType.Eingabe
+        Me.txtBeringungszentrale.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBeringungszentrale.Value = ""
         Me.txtBeringungszentrale.ValueMember = ""
         '
@@ -737,11 +737,11 @@ Partial Class frmEditZentrale
         Me.txtGUIDZentrale.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtGUIDZentrale.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtGUIDZentrale.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtGUIDZentrale.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Dateiauswahl
+        Me.txtGUIDZentrale.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtGUIDZentrale.ButtonTabStop = False
         Me.txtGUIDZentrale.ButtonToolTip = ""
         Me.txtGUIDZentrale.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtGUIDZentrale.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.SingleValue
+        Me.txtGUIDZentrale.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtGUIDZentrale.ContextMenuInt = Nothing
         Me.txtGUIDZentrale.DisplayMember = ""
         Me.txtGUIDZentrale.DisplayText = ""
@@ -780,7 +780,7 @@ Partial Class frmEditZentrale
         Me.txtGUIDZentrale.TextBackColor = System.Drawing.SystemColors.Control
         Me.txtGUIDZentrale.TextColor = System.Drawing.Color.Black
         Me.txtGUIDZentrale.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtGUIDZentrale.Type = NORNERIO.Standard.Controls.Eingabe.eType.Eingabe
+        Me.txtGUIDZentrale.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtGUIDZentrale.Value = ""
         Me.txtGUIDZentrale.ValueMember = ""
         '
@@ -793,11 +793,11 @@ Partial Class frmEditZentrale
         Me.txtBemerkung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBemerkung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBemerkung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Dateiauswahl
+        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtBemerkung.ButtonTabStop = False
         Me.txtBemerkung.ButtonToolTip = ""
         Me.txtBemerkung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.SingleValue
+        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtBemerkung.ContextMenuInt = Nothing
         Me.txtBemerkung.DisplayMember = ""
         Me.txtBemerkung.DisplayText = ""
@@ -836,7 +836,7 @@ Partial Class frmEditZentrale
         Me.txtBemerkung.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtBemerkung.TextColor = System.Drawing.Color.Black
         Me.txtBemerkung.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Eingabe
+        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBemerkung.Value = ""
         Me.txtBemerkung.ValueMember = ""
         '
@@ -904,7 +904,7 @@ Partial Class frmEditZentrale
         Me.txtAdressierung.ButtonToolTip = ""
         Me.txtAdressierung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtAdressierung.DataTable = Nothing
-        Me.txtAdressierung.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.combobox
+        Me.txtAdressierung.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtAdressierung.DisplayMember = ""
         Me.txtAdressierung.ExcludeSearchColumns = CType(resources.GetObject("txtAdressierung.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtAdressierung.IsButtonEnabled = True
@@ -943,7 +943,7 @@ Partial Class frmEditZentrale
         Me.txtAdressierung.TextActiveBackColor = System.Drawing.Color.White
         Me.txtAdressierung.TextBackColor = System.Drawing.Color.White
         Me.txtAdressierung.Ticks = CType(0, Long)
-        Me.txtAdressierung.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.ComboBox
+        Me.txtAdressierung.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtAdressierung.Value = ""
         Me.txtAdressierung.ValueMember = ""
         Me.txtAdressierung.VisibleColumns = CType(resources.GetObject("txtAdressierung.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -957,7 +957,7 @@ Partial Class frmEditZentrale
         Me.txtVerweis.ButtonToolTip = ""
         Me.txtVerweis.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtVerweis.DataTable = Nothing
-        Me.txtVerweis.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.combobox
+        Me.txtVerweis.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtVerweis.DisplayMember = ""
         Me.txtVerweis.ExcludeSearchColumns = CType(resources.GetObject("txtVerweis.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtVerweis.IsButtonEnabled = True
@@ -996,7 +996,7 @@ Partial Class frmEditZentrale
         Me.txtVerweis.TextActiveBackColor = System.Drawing.Color.White
         Me.txtVerweis.TextBackColor = System.Drawing.Color.White
         Me.txtVerweis.Ticks = CType(0, Long)
-        Me.txtVerweis.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Eingabe
+        Me.txtVerweis.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Entry
         Me.txtVerweis.Value = ""
         Me.txtVerweis.ValueMember = ""
         Me.txtVerweis.VisibleColumns = CType(resources.GetObject("txtVerweis.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1010,7 +1010,7 @@ Partial Class frmEditZentrale
         Me.txtAlias.ButtonToolTip = ""
         Me.txtAlias.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtAlias.DataTable = Nothing
-        Me.txtAlias.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.combobox
+        Me.txtAlias.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtAlias.DisplayMember = ""
         Me.txtAlias.ExcludeSearchColumns = CType(resources.GetObject("txtAlias.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtAlias.IsButtonEnabled = True
@@ -1049,7 +1049,7 @@ Partial Class frmEditZentrale
         Me.txtAlias.TextActiveBackColor = System.Drawing.Color.White
         Me.txtAlias.TextBackColor = System.Drawing.Color.White
         Me.txtAlias.Ticks = CType(0, Long)
-        Me.txtAlias.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Eingabe
+        Me.txtAlias.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Entry
         Me.txtAlias.Value = ""
         Me.txtAlias.ValueMember = ""
         Me.txtAlias.VisibleColumns = CType(resources.GetObject("txtAlias.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1095,11 +1095,11 @@ Partial Class frmEditZentrale
         Me.txtInschrift.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtInschrift.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtInschrift.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtInschrift.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Dateiauswahl
+        Me.txtInschrift.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtInschrift.ButtonTabStop = False
         Me.txtInschrift.ButtonToolTip = ""
         Me.txtInschrift.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtInschrift.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.SingleValue
+        Me.txtInschrift.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtInschrift.ContextMenuInt = Nothing
         Me.txtInschrift.DisplayMember = ""
         Me.txtInschrift.DisplayText = ""
@@ -1138,7 +1138,7 @@ Partial Class frmEditZentrale
         Me.txtInschrift.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtInschrift.TextColor = System.Drawing.Color.Black
         Me.txtInschrift.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtInschrift.Type = NORNERIO.Standard.Controls.Eingabe.eType.Eingabe
+        Me.txtInschrift.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtInschrift.Value = ""
         Me.txtInschrift.ValueMember = ""
         '
@@ -1150,11 +1150,11 @@ Partial Class frmEditZentrale
         Me.txtEuring.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtEuring.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtEuring.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtEuring.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Dateiauswahl
+        Me.txtEuring.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtEuring.ButtonTabStop = False
         Me.txtEuring.ButtonToolTip = ""
         Me.txtEuring.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
-        Me.txtEuring.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.SingleValue
+        Me.txtEuring.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtEuring.ContextMenuInt = Nothing
         Me.txtEuring.DisplayMember = ""
         Me.txtEuring.DisplayText = ""
@@ -1193,7 +1193,7 @@ Partial Class frmEditZentrale
         Me.txtEuring.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtEuring.TextColor = System.Drawing.Color.Black
         Me.txtEuring.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtEuring.Type = NORNERIO.Standard.Controls.Eingabe.eType.Eingabe
+        Me.txtEuring.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtEuring.Value = ""
         Me.txtEuring.ValueMember = ""
         '
@@ -1205,7 +1205,7 @@ Partial Class frmEditZentrale
         Me.txtLand.ButtonToolTip = ""
         Me.txtLand.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtLand.DataTable = Nothing
-        Me.txtLand.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.combobox
+        Me.txtLand.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtLand.DisplayMember = ""
         Me.txtLand.ExcludeSearchColumns = CType(resources.GetObject("txtLand.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtLand.IsButtonEnabled = True
@@ -1244,7 +1244,7 @@ Partial Class frmEditZentrale
         Me.txtLand.TextActiveBackColor = System.Drawing.Color.White
         Me.txtLand.TextBackColor = System.Drawing.Color.White
         Me.txtLand.Ticks = CType(0, Long)
-        Me.txtLand.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Eingabe
+        Me.txtLand.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Entry
         Me.txtLand.Value = ""
         Me.txtLand.ValueMember = ""
         Me.txtLand.VisibleColumns = CType(resources.GetObject("txtLand.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1258,7 +1258,7 @@ Partial Class frmEditZentrale
         Me.txtSprache.ButtonToolTip = ""
         Me.txtSprache.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtSprache.DataTable = Nothing
-        Me.txtSprache.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.combobox
+        Me.txtSprache.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtSprache.DisplayMember = ""
         Me.txtSprache.ExcludeSearchColumns = CType(resources.GetObject("txtSprache.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtSprache.IsButtonEnabled = True
@@ -1297,7 +1297,7 @@ Partial Class frmEditZentrale
         Me.txtSprache.TextActiveBackColor = System.Drawing.Color.White
         Me.txtSprache.TextBackColor = System.Drawing.Color.White
         Me.txtSprache.Ticks = CType(0, Long)
-        Me.txtSprache.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Eingabe
+        Me.txtSprache.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Entry
         Me.txtSprache.Value = ""
         Me.txtSprache.ValueMember = ""
         Me.txtSprache.VisibleColumns = CType(resources.GetObject("txtSprache.VisibleColumns"), System.Collections.Generic.List(Of String))

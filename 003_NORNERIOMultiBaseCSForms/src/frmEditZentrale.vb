@@ -13,7 +13,7 @@ Public Class frmEditZentrale
     ''' </summary>
     Public ReadOnly Property CanEdit As Boolean
         Get
-            If Application.Version.AppType <> BaseClasses.clsEnums.eAppTypes.BirdBase Then Return False
+            If Application.Version.AppType <> BaseClasses.clsEnums.eAppType.BirdData Then Return False
             If Application.UserRights.AllowEditBirdBaseOrte = False Then Return False
             Return True
         End Get
@@ -35,15 +35,15 @@ Public Class frmEditZentrale
             If tmpSelected.Trim = "" Then tmpSelected = Application.NetObjects.ComboBoxDatasets.EmptyItemText
             ' The data table is rebuilt only when the control has none yet or the shared cache for
             ' this dataset was invalidated. Otherwise the existing table is reused.
-            If txtAlias.DataTable Is Nothing Or (Application.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.ortszentralenliste) = False) Then
+            If txtAlias.DataTable Is Nothing Or (Application.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Zentralen) = False) Then
                 ParentList.Clear()
-                ParentList.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.ortszentralenliste))
+                ParentList.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Zentralen))
                 With txtAlias
-                    .Type = Standard.Controls.FilterTextBox.eType.ComboBox
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(
-                                    Application.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.ortszentralenliste),
-                                    Application.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.ortszentralenliste),
+                                    Application.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Zentralen),
+                                    Application.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Zentralen),
                                     "Zentrale",
                                     ParentList
                                  )
@@ -57,15 +57,15 @@ Public Class frmEditZentrale
         If Control Is txtVerweis Then
             tmpSelected = SelectedValue
             If tmpSelected.Trim = "" Then tmpSelected = Application.NetObjects.ComboBoxDatasets.EmptyItemText
-            If txtVerweis.DataTable Is Nothing Or (Application.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.ortszentralenliste) = False) Then
+            If txtVerweis.DataTable Is Nothing Or (Application.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Zentralen) = False) Then
                 ParentList.Clear()
-                ParentList.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.ortszentralenliste))
+                ParentList.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Zentralen))
                 With txtVerweis
-                    .Type = Standard.Controls.FilterTextBox.eType.ComboBox
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(
-                                    Application.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.ortszentralenliste),
-                                    Application.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.ortszentralenliste),
+                                    Application.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Zentralen),
+                                    Application.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Zentralen),
                                     "Zentrale",
                                     ParentList
                                  )
@@ -82,15 +82,15 @@ Public Class frmEditZentrale
             ' country", so ContainsValue and AddValue work with one consistent key.
             If tmpSelected.Trim = "" Then tmpSelected = NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(System.Guid.Empty.ToString)
 
-            If (txtLand.DataTable Is Nothing) Or (Application.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.RegionenAdressen)) = False Then
+            If (txtLand.DataTable Is Nothing) Or (Application.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.AdministrativeEinheiten)) = False Then
                 ParentList.Clear()
-                ParentList.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.RegionenAdressen))
+                ParentList.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.AdministrativeEinheiten))
                 With txtLand
-                    .Type = Standard.Controls.FilterTextBox.eType.ComboBox
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.RegionenAdressen, , , , "ID_Regiontyp=" & BaseClasses.clsEnums.eRegionTyp.Land),
-                                Application.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.RegionenAdressen),
-                                Application.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.RegionenAdressen),
+                    .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.AdministrativeEinheiten, , , , "ID_Regiontyp=" & BaseClasses.clsEnums.eRegionTyp.Land),
+                                Application.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.AdministrativeEinheiten),
+                                Application.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.AdministrativeEinheiten),
                                 ParentList)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
@@ -98,15 +98,15 @@ Public Class frmEditZentrale
                 ' With a cached table, values added for a previous record are removed first;
                 ' otherwise every opened record would leave its extra entry in the shared list.
                 With txtLand
-                    Application.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.RegionenAdressen)
+                    Application.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.AdministrativeEinheiten)
                 End With
             End If
 
             ' A stored value missing from the list is added to the table, so the combo can still
             ' show the record's current value instead of rejecting it.
-            If Application.NetObjects.ComboBoxDatasets.ContainsValue(txtLand.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.RegionenAdressen, tmpSelected) = False Then
+            If Application.NetObjects.ComboBoxDatasets.ContainsValue(txtLand.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.AdministrativeEinheiten, tmpSelected) = False Then
                 With txtLand
-                    Application.NetObjects.ComboBoxDatasets.AddValue(.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.RegionenAdressen, tmpSelected)
+                    Application.NetObjects.ComboBoxDatasets.AddValue(.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.AdministrativeEinheiten, tmpSelected)
                 End With
             End If
             If txtLand.MustRefresh = True Then txtLand.Refresh()
@@ -119,27 +119,27 @@ Public Class frmEditZentrale
             ' loaded here.
             tmpSelected = "0"
             If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(SelectedValue) Then tmpSelected = SelectedValue
-            If (txtSprache.DataTable Is Nothing) Or (Application.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.sprachliste)) = False Then
+            If (txtSprache.DataTable Is Nothing) Or (Application.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Sprache)) = False Then
                 ParentList.Clear()
-                ParentList.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.sprachliste))
+                ParentList.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Sprache))
                 With txtSprache
-                    .Type = Standard.Controls.FilterTextBox.eType.ComboBox
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.sprachliste),
-                                Application.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.sprachliste),
-                                Application.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.sprachliste),
+                    .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Sprache),
+                                Application.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Sprache),
+                                Application.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Sprache),
                                 ParentList)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
                 With txtSprache
-                    Application.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.sprachliste)
+                    Application.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Sprache)
                 End With
             End If
 
-            If Application.NetObjects.ComboBoxDatasets.ContainsValue(txtSprache.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.sprachliste, tmpSelected) = False Then
+            If Application.NetObjects.ComboBoxDatasets.ContainsValue(txtSprache.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Sprache, tmpSelected) = False Then
                 With txtSprache
-                    Application.NetObjects.ComboBoxDatasets.AddValue(.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.sprachliste, tmpSelected)
+                    Application.NetObjects.ComboBoxDatasets.AddValue(.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Sprache, tmpSelected)
                 End With
             End If
             If txtSprache.MustRefresh = True Then txtSprache.Refresh()
@@ -149,27 +149,27 @@ Public Class frmEditZentrale
         If Control Is txtAdressierung Then
             tmpSelected = "0"
             If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(SelectedValue) Then tmpSelected = SelectedValue
-            If (txtAdressierung.DataTable Is Nothing) Or (Application.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Adressierung)) = False Then
+            If (txtAdressierung.DataTable Is Nothing) Or (Application.NetObjects.ComboBoxDatasets.InCache(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.BirdBase_ZentraleAdressierung)) = False Then
                 ParentList.Clear()
-                ParentList.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Adressierung))
+                ParentList.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.BirdBase_ZentraleAdressierung))
                 With txtAdressierung
-                    .Type = Standard.Controls.FilterTextBox.eType.ComboBox
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Adressierung),
-                                Application.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Adressierung),
-                                Application.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Adressierung),
+                    .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.BirdBase_ZentraleAdressierung),
+                                Application.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.BirdBase_ZentraleAdressierung),
+                                Application.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.BirdBase_ZentraleAdressierung),
                                 ParentList)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
                 With txtAdressierung
-                    Application.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Adressierung)
+                    Application.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.BirdBase_ZentraleAdressierung)
                 End With
             End If
 
-            If Application.NetObjects.ComboBoxDatasets.ContainsValue(txtAdressierung.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Adressierung, tmpSelected) = False Then
+            If Application.NetObjects.ComboBoxDatasets.ContainsValue(txtAdressierung.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.BirdBase_ZentraleAdressierung, tmpSelected) = False Then
                 With txtAdressierung
-                    Application.NetObjects.ComboBoxDatasets.AddValue(.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Adressierung, tmpSelected)
+                    Application.NetObjects.ComboBoxDatasets.AddValue(.DataTable, BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.BirdBase_ZentraleAdressierung, tmpSelected)
                 End With
             End If
             If txtAdressierung.MustRefresh = True Then txtAdressierung.Refresh()
@@ -333,7 +333,7 @@ Public Class frmEditZentrale
 
         With _Beobachter
             ' Centres share the observer record and are told apart by this person type.
-            .ID_Personentyp = BaseClasses.clsEnums.ePersonentyp.Zentrale
+            .ID_Personentyp = BaseClasses.clsEnums.ePersonentyp.BirdBase_Zentrale
             .Beobachter = txtBeringungszentrale.Value.Trim
             ' The Kürzel is forced to upper case here as well, independent of the control's casing
             ' setting.

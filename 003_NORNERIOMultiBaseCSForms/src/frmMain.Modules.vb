@@ -9,7 +9,14 @@ Partial Public Class frmMain
 
     ''' <summary>Module selection commands of the modules whose page is in the build (the navigator hides some, e.g. Explorer).</summary>
     Private ReadOnly _ModuleMenu As New Dictionary(Of eMenuConstants, ShortcutBar.eModule) From {
-        {eMenuConstants.cMenu_Modulauswahl_Explorer, ShortcutBar.eModule.Explorer}}
+        {eMenuConstants.cMenu_Modulauswahl_Explorer, ShortcutBar.eModule.Explorer},
+        {eMenuConstants.cMenu_Modulauswahl_Eingabe, ShortcutBar.eModule.Eingabe},
+        {eMenuConstants.cMenu_Modulauswahl_Etikettendruck, ShortcutBar.eModule.Etiketten},
+        {eMenuConstants.cMenu_Modulauswahl_FileManager, ShortcutBar.eModule.FileManager},
+        {eMenuConstants.cMenu_Modulauswahl_Regionen, ShortcutBar.eModule.Regionen},
+        {eMenuConstants.cMenu_Modulauswahl_Karte, ShortcutBar.eModule.Karte},
+        {eMenuConstants.cMenu_Modulauswahl_Stammdaten, ShortcutBar.eModule.Stammdaten},
+        {eMenuConstants.cMenu_Modulauswahl_WebTileKarte, ShortcutBar.eModule.WebTileKarte}}
 
     Public ReadOnly Property Navigator As ShortcutBar
         Get
@@ -55,8 +62,30 @@ Partial Public Class frmMain
     ''' <summary>The page of each module whose control is in the build; Nothing for the others.</summary>
     Private Function CreatePage(Modul As ShortcutBar.eModule) As Control
         Select Case Modul
+            Case ShortcutBar.eModule.Eingabe
+                Return New ctlEingabe With {.Application = _App}
+            Case ShortcutBar.eModule.Etiketten
+                Dim Etiketten As New ctlEtiketten With {.Application = _App}
+                Etiketten.InitControl()
+                Return Etiketten
             Case ShortcutBar.eModule.Explorer
                 Return New frmExplorer With {.TopLevel = False, .FormBorderStyle = FormBorderStyle.None, .Visible = True}
+            Case ShortcutBar.eModule.FileManager
+                Dim Files As New FileManager With {.Application = _App}
+                Files.RefreshData(True)
+                Return Files
+            Case ShortcutBar.eModule.Karte
+                Return New GMapMap With {.Application = _App}
+            Case ShortcutBar.eModule.WebTileKarte
+                Return New MapView With {.Application = _App}
+            Case ShortcutBar.eModule.Stammdaten
+                Dim MasterData As New ctlMasterData With {.Application = _App}
+                MasterData.SetType(eMasterData.AlleArten)
+                Return MasterData
+            Case ShortcutBar.eModule.Regionen
+                Dim Regionen As New ctlRegionen With {.Application = _App}
+                Regionen.Init()
+                Return Regionen
         End Select
         Return Nothing
     End Function

@@ -88,7 +88,7 @@ Partial Class frmReferenzCheckChildArten
         Me.GridGroupingEx.ColumnMinWidth = 100
         Me.GridGroupingEx.Dock = System.Windows.Forms.DockStyle.Fill
         Me.GridGroupingEx.ExcludeColumns = CType(resources.GetObject("GridGroupingEx.ExcludeColumns"), System.Collections.Generic.List(Of String))
-        Me.GridGroupingEx.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.Invisible_On_No_Filter
+        Me.GridGroupingEx.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.Simple
         Me.GridGroupingEx.InternContextmenuOnHeaders_Enabled = False
         Me.GridGroupingEx.InternContextmenuOnHeaders_ShowColumnSchema = False
         Me.GridGroupingEx.InternContextmenuOnHeaders_ShowColumnSelector = False
@@ -108,8 +108,8 @@ Partial Class frmReferenzCheckChildArten
         Me.GridGroupingEx.IsUseGridLines = False
         Me.GridGroupingEx.IsUseInternColumnRemove = False
         Me.GridGroupingEx.IsUseInternColumnSelection = False
-        Me.GridGroupingEx.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.Normal_8x9
-        Me.GridGroupingEx.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.Tiny
+        Me.GridGroupingEx.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.[Default]
+        Me.GridGroupingEx.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.Small
         Me.GridGroupingEx.Location = New System.Drawing.Point(0, 31)
         Me.GridGroupingEx.MaxRowsFilterBar = CType(50000, Long)
         Me.GridGroupingEx.MultiSelect = True
@@ -117,7 +117,7 @@ Partial Class frmReferenzCheckChildArten
         Me.GridGroupingEx.RegistryName = ""
         Me.GridGroupingEx.RegistryType = ""
         Me.GridGroupingEx.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(221, Byte), Integer), CType(CType(252, Byte), Integer))
-        Me.GridGroupingEx.ShowCurrentCellBorderBehavior = Syncfusion.Windows.Forms.Grid.GridShowCurrentCellBorder.GridSetting
+        Me.GridGroupingEx.ShowCurrentCellBorderBehavior = Syncfusion.Windows.Forms.Grid.GridShowCurrentCellBorder.WhenGridActive
         Me.GridGroupingEx.Size = New System.Drawing.Size(800, 381)
         Me.GridGroupingEx.StandardColumns = CType(resources.GetObject("GridGroupingEx.StandardColumns"), System.Collections.Generic.List(Of String))
         Me.GridGroupingEx.TabIndex = 5

@@ -198,7 +198,7 @@ Public Class frmReferenzCheckChildArten
             .SelectedRecords(0).Record.SetValue(GridGroupingEx.Column_DataBaseFieldName("ID_ArtenTyp"), frm.ID_ArtenTyp)
             ' The display text is looked up from the new ID in DeCH, so the Artentyp column stays
             ' in step with ID_ArtenTyp.
-            .SelectedRecords(0).Record.SetValue(GridGroupingEx.Column_DataBaseFieldName("Artentyp"), Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Artentyp, CInt(frm.ID_ArtenTyp).ToString, clsEnums.eSprache.DeCH))
+            .SelectedRecords(0).Record.SetValue(GridGroupingEx.Column_DataBaseFieldName("Artentyp"), Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Artentyp, CInt(frm.ID_ArtenTyp).ToString, clsEnums.eSprache.German))
         End With
 
         GridGroupingEx.Invalidate()
@@ -206,16 +206,16 @@ Public Class frmReferenzCheckChildArten
     End Sub
     Private Sub SetSelectedArtentyp()
 
-        Dim frm As New Standard.Components.Forms.frmListSearch("", "")
+        Dim frm As New Standard.Components.Forms.DevEx.frmListSearch("", "")
         Dim iNewValue As Integer = 0
         Dim cNewValue As String = ""
 
         Application.NetObjects.Functions.SetStyle_ListSearch(frm, Application)
         With frm
-            .Datatable = Application.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.ArtenTypen, False)
+            .Datatable = Application.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.ArtenTyp, False)
             .IndexColumn = "ID_Artentyp"
             .HeaderTitle = "Taxon-Typ festlegen"
-            .Text = Application.System.AppTitle
+            .Text = Application.Version.AppTitle
             .ShowIndexColumn = False
             .VisibleColumns.Clear()
             .VisibleColumns.Add("Artentyp")
@@ -227,7 +227,7 @@ Public Class frmReferenzCheckChildArten
 
         ' MultiSelect is off in the list search, so only the first selected value is used.
         iNewValue = CInt(frm.SelectedValues.Item(0))
-        cNewValue = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Artentyp, CStr(iNewValue), clsEnums.eSprache.DeCH)
+        cNewValue = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Artentyp, CStr(iNewValue), clsEnums.eSprache.German)
 
         ' One chosen taxon type is applied to every selected record, together with its matching
         ' display text.
@@ -242,7 +242,7 @@ Public Class frmReferenzCheckChildArten
 
     Private Sub SetGridOptions()
         With GridGroupingEx
-            .FilterBarModus = GridGroupingEx.eFilterBarModus.IsvisibleWithoutEditor
+            .FilterBarModus = GridGroupingEx.eFilterBarModus.Simple
             .IsShowFilterBar = False
             .IsUseAlternatingRowColor = Application.Optionen.AppSettings.IsShowGrid2Farbig
             .IsUseGridLines = Application.Optionen.AppSettings.IsShowGridLines
@@ -334,7 +334,7 @@ Public Class frmReferenzCheckChildArten
 
                 '  neue Art anlegen
                 '----------------------------------------------------------------------------------------------------
-                ReferenzEditor.Arten_AddNew(ArtNodeParent, cArt_Wissenschaftlich, cArt_Deutsch, cAutor, "", iID_ArtenTyp, ID_Secundum, clsEnums.eTaxaStatus.None)
+                ReferenzEditor.Arten_AddNew(ArtNodeParent, cArt_Wissenschaftlich, cArt_Deutsch, cAutor, "", iID_ArtenTyp, ID_Secundum, clsEnums.eTaxaStatus.TaxaGueltig)
             End If
 
         Next

@@ -61,7 +61,7 @@ Partial Class frmReferenzCheckChildArtenEditArt
         Me.txtArtenTyp.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtArtenTyp.DataFilter = ""
         Me.txtArtenTyp.DataTable = Nothing
-        Me.txtArtenTyp.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Merged
+        Me.txtArtenTyp.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtArtenTyp.DisplayMember = ""
         Me.txtArtenTyp.ExcludeSearchColumns = CType(resources.GetObject("txtArtenTyp.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtArtenTyp.InfoText = ""
@@ -107,7 +107,7 @@ Partial Class frmReferenzCheckChildArtenEditArt
         Me.txtArtenTyp.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtArtenTyp.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtArtenTyp.Ticks = CType(0, Long)
-        Me.txtArtenTyp.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Eine_Spalte_ComboBox
+        Me.txtArtenTyp.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtArtenTyp.Value = ""
         Me.txtArtenTyp.ValueMember = ""
         Me.txtArtenTyp.VisibleColumns = CType(resources.GetObject("txtArtenTyp.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -121,11 +121,11 @@ Partial Class frmReferenzCheckChildArtenEditArt
         Me.txtArtDeutsch.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtArtDeutsch.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtArtDeutsch.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtArtDeutsch.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Refresh
+        Me.txtArtDeutsch.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtArtDeutsch.ButtonTabStop = False
         Me.txtArtDeutsch.ButtonToolTip = ""
         Me.txtArtDeutsch.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtArtDeutsch.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Filter_Removing_Invalids
+        Me.txtArtDeutsch.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtArtDeutsch.ContextMenuInt = Nothing
         Me.txtArtDeutsch.DisplayMember = ""
         Me.txtArtDeutsch.DisplayText = ""
@@ -167,7 +167,7 @@ Partial Class frmReferenzCheckChildArtenEditArt
         Me.txtArtDeutsch.TextColor = System.Drawing.Color.Black
         Me.txtArtDeutsch.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtArtDeutsch.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtArtDeutsch.Type = NORNERIO.Standard.Controls.Eingabe.eType.A_Z_Text
+        Me.txtArtDeutsch.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtArtDeutsch.Value = ""
         Me.txtArtDeutsch.ValueMember = ""
         '
@@ -179,11 +179,11 @@ Partial Class frmReferenzCheckChildArtenEditArt
         Me.txtAutor.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAutor.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAutor.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAutor.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Refresh
+        Me.txtAutor.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAutor.ButtonTabStop = False
         Me.txtAutor.ButtonToolTip = ""
         Me.txtAutor.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAutor.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Filter_Removing_Invalids
+        Me.txtAutor.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtAutor.ContextMenuInt = Nothing
         Me.txtAutor.DisplayMember = ""
         Me.txtAutor.DisplayText = ""
@@ -225,7 +225,7 @@ Partial Class frmReferenzCheckChildArtenEditArt
         Me.txtAutor.TextColor = System.Drawing.Color.Black
         Me.txtAutor.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAutor.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtAutor.Type = NORNERIO.Standard.Controls.Eingabe.eType.A_Z_Text
+        Me.txtAutor.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAutor.Value = ""
         Me.txtAutor.ValueMember = ""
         '
@@ -237,11 +237,11 @@ Partial Class frmReferenzCheckChildArtenEditArt
         Me.txtArtWissenschaftlich.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtArtWissenschaftlich.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtArtWissenschaftlich.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtArtWissenschaftlich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Refresh
+        Me.txtArtWissenschaftlich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtArtWissenschaftlich.ButtonTabStop = False
         Me.txtArtWissenschaftlich.ButtonToolTip = ""
         Me.txtArtWissenschaftlich.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtArtWissenschaftlich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Filter_Removing_Invalids
+        Me.txtArtWissenschaftlich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtArtWissenschaftlich.ContextMenuInt = Nothing
         Me.txtArtWissenschaftlich.DisplayMember = ""
         Me.txtArtWissenschaftlich.DisplayText = ""
@@ -283,7 +283,7 @@ Partial Class frmReferenzCheckChildArtenEditArt
         Me.txtArtWissenschaftlich.TextColor = System.Drawing.Color.Black
         Me.txtArtWissenschaftlich.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtArtWissenschaftlich.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtArtWissenschaftlich.Type = NORNERIO.Standard.Controls.Eingabe.eType.A_Z_Text
+        Me.txtArtWissenschaftlich.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtArtWissenschaftlich.Value = ""
         Me.txtArtWissenschaftlich.ValueMember = ""
         '

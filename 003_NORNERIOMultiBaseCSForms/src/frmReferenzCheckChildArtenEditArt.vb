@@ -96,7 +96,7 @@ Public Class frmReferenzCheckChildArtenEditArt
 
         With txtArtenTyp
             ' This overrides the one-column type set in the designer.
-            .Type = FilterTextBox.eType.Zwei_Spalten_ComboTextBox
+            .Type = FilterTextBox.eType.DropDown
             .OwnerForm = Me.ParentForm
             ' The list shows the "Artentyp" column and stores "ID_Artentyp" as the value;
             ' "Artentyp" is passed as a column not to use.

@@ -11,3 +11,5 @@ Imports System.Runtime.InteropServices
 ' Wenn Sie auf einen Typ in dieser Assembly von COM aus zugreifen müssen, 
 ' legen Sie das ComVisible-Attribut für diesen Typ auf "True" fest.
 <Assembly: ComVisible(False)> 
+
+<Assembly: Runtime.CompilerServices.InternalsVisibleTo("MultiBaseCS.Tests")>

@@ -8,14 +8,14 @@ Imports NORNERIO.MultiBaseCS.Assistents
 
 Partial Public Class MBCSService
 
-  Private Property _ServiceItems As clsMBCSServiceItems
-  Private Property _Cloud As clsCloudSync
-  Private Property _Export_Werbeo As clsExport_REST_Werbeo
-  Private Property _Import_Werbeo As clsImport_REST_Werbeo
+  ' set aside: repeats the WithEvents field in MBCSService.vb: Private Property _ServiceItems As clsMBCSServiceItems
+  ' set aside: repeats the WithEvents field in MBCSService.vb: Private Property _Cloud As clsCloudSync
+  ' set aside: repeats the WithEvents field in MBCSService.vb: Private Property _Export_Werbeo As clsExport_REST_Werbeo
+  ' set aside: repeats the WithEvents field in MBCSService.vb: Private Property _Import_Werbeo As clsImport_REST_Werbeo
 
-  Public Property Version_Major As Integer
-  Public Property Version_Minor As Integer
-  Public Property Version_Build As Integer
+  ' set aside: repeats the property in MBCSService.vb: Public Property Version_Major As Integer
+  ' set aside: repeats the property in MBCSService.vb: Public Property Version_Minor As Integer
+  ' set aside: repeats the property in MBCSService.vb: Public Property Version_Build As Integer
 
   ''' <summary>
   ''' Diese Routine exportiert geänderte Beobachtungen nach Werbeo
@@ -475,9 +475,9 @@ Partial Public Class MBCSService
           AddLog("Cloud: ServerURL: " & _Cloud.ServerURL, True, False)
           AddLog("Cloud: PicturePath: " & _Cloud.PicturePath, True, False)
           Select Case oServiceItem.Cloud_Modus
-            Case clsCloudSync.eCloudModus.OnlyDown
+            Case clsCloudSync.eCloudModus.OnlyDownload
               AddLog("Cloud: Modus: Nur Download", True, False)
-            Case clsCloudSync.eCloudModus.OnlyUp
+            Case clsCloudSync.eCloudModus.OnlyUpload
               AddLog("Cloud: Modus: Nur Upload", True, False)
             Case Else
               AddLog("Cloud: Modus: Synchronisation", True, False)

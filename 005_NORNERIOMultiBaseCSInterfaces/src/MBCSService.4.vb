@@ -38,9 +38,9 @@ Partial Public Class MBCSService
       ' *** DBMS prüfen
       Select Case oServiceItem.Application.Database.DBMS
 
-        Case Enums.eDBMS.eSQLServer,
-             Enums.eDBMS.eSQLServerCompact,
-             Enums.eDBMS.ePostGreSQL
+        Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer,
+             NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServerCompact,
+             NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
           ' *** OK
 
         Case Else
@@ -161,7 +161,7 @@ Partial Public Class MBCSService
       strDebugInfo = "HasUpdates"
       lngHasUpdates = oReferenz.HasUpdates(oReferenz.UpdateData)
       ' *** Getestet und gemacht da das Datum besser zu Auswerten geht als Ticks 
-      oServiceItem.Application.Database.Parameter.SetParameter(clsEnums.eParameter.CheckForUpdatesDate, CStr(Now.Ticks))
+      oServiceItem.Application.Database.Parameter.SetParameter(clsEnums.eParameter.LastRefListCheck, CStr(Now.Ticks))
       ' HasUpdates result: 0 means no updates, -1 means the check could not reach the server,
       ' below -1 means another error, and above 0 means updates are available.
       Select Case lngHasUpdates
@@ -218,8 +218,8 @@ Partial Public Class MBCSService
         .IsDoAllWorkItems = False
         .IsShowProgress = False
         ' *** Nur die Punkte sind aktiv, die wir auch prüfen wollen
-        .EnabledWorkItems.Add(clsDataMaintenance.eWorkItems.UpdateLAEARaster)
-        .EnabledWorkItems.Add(clsDataMaintenance.eWorkItems.UpdateMTBRaster)
+        .EnabledWorkItems.Add(clsDataMaintenance.eWorkItems.UpdateLAEARasterNULL)
+        .EnabledWorkItems.Add(clsDataMaintenance.eWorkItems.UpdateMTBRasterNULL)
         ' Each raster calculation is capped at 25000 items per run.
         .MaxItems_UpdateLAEARaster = 25000
         .MaxItems_UpdateMTBRaster = 25000
@@ -342,7 +342,7 @@ Partial Public Class MBCSService
           .Version.Version_Minor = Version_Minor
           .Version.Version_Build = Version_Build
           .Database.CommandTimeOut = 180
-          .Version.AppType = clsEnums.eAppType.Common
+          .Version.AppType = clsEnums.eAppType.Home
           ' Only one connection attempt is made per database.
           .Database.MaxTryConnectDataBase = 1
           .Database.ConnectDataBaseConnectionString(strConnectionString, strLastConnectionWarning, False, False, True)
@@ -406,7 +406,7 @@ Partial Public Class MBCSService
             Dim lstUpdates As List(Of clsReferenzTableData) = oReferenz.UpdateData
             lngHasUpdates = oReferenz.HasUpdates(lstUpdates)
             ' *** Getestet und gemacht da das Datum besser zu Auswerten geht als Ticks 
-            oApp.Database.Parameter.SetParameter(clsEnums.eParameter.CheckForUpdatesDate, CStr(Now.Ticks))
+            oApp.Database.Parameter.SetParameter(clsEnums.eParameter.LastRefListCheck, CStr(Now.Ticks))
             Select Case lngHasUpdates
               Case 0
                 AddLog("CheckRefLists: Es sind keine aktualisierten Referenzlisten verfügbar", True, False)
@@ -480,7 +480,7 @@ Partial Public Class MBCSService
               ' Clears the exclusion and enables only this work item, so nothing else runs in
               ' this pass.
               .Exclude_RefreshIndizes = False
-              .SetWorkItemEnabled(clsDataMaintenance.eWorkItems.RefreshIndizes, True)
+              .SetWorkItemEnabled(clsDataMaintenance.eWorkItems.RefreshIndices, True)
             End With
 
             _DataMaintenance.DoWork()
@@ -506,7 +506,7 @@ Partial Public Class MBCSService
               ' Same pattern as the index step: clear the exclusion, then enable only this one
               ' item.
               .Exclude_ReduceTransactionProtokoll = False
-              .SetWorkItemEnabled(clsDataMaintenance.eWorkItems.ReduceTransactionProtokoll, True)
+              .SetWorkItemEnabled(clsDataMaintenance.eWorkItems.ReduceTransferProtokoll, True)
             End With
 
             _DataMaintenance.DoWork()

@@ -79,14 +79,14 @@ Partial Public Class MBCSService
 				' Only MultiBaseCS_Import sets the licence flag. The scan stops at the first
 				' such item.
 				Select Case _WorkerItem.ID_WorkerTyp
-					Case eWorkerItemType.MultiBaseCS_Import
+					Case eWorkerItemType.Import_MBCS_File
 						b_AnyItemOnline_Import = True
 						Exit For
 				End Select
 
 			Next
 
-			oServiceItem.Application.Version.AppType = eAppType.MultiBaseCS_Service
+			oServiceItem.Application.Version.AppType = eAppType.Server
 
 			'Lizenzkontrolle für Read und Write-Online-Import und Export
 			If b_AnyItemOnline_Import Then
@@ -109,7 +109,7 @@ Partial Public Class MBCSService
 
 				Select Case _WorkerItem.ID_WorkerTyp
 
-					Case eWorkerItemType.MultiBaseCS_Import, eWorkerItemType.Import_Dropbox_Online
+					Case eWorkerItemType.Import_MBCS_File, eWorkerItemType.Import_MBCS_Online
 
 						' Without a licence, both import types are skipped without calling
 						' Store. Their status stays as queued, so the next run's query selects
@@ -125,9 +125,9 @@ Partial Public Class MBCSService
 						End If
 
 						Select Case _WorkerItem.ID_WorkerTyp
-							Case eWorkerItemType.MultiBaseCS_Import
+							Case eWorkerItemType.Import_MBCS_File
 								AddLog("Import gestartet: MultiBaseCS Datenbank: Dateiname: " & _WorkerItem.FileName, True)
-							Case eWorkerItemType.Import_Dropbox_Online
+							Case eWorkerItemType.Import_MBCS_Online
 								AddLog("Import gestartet: MultiBaseCS Online-Speicher: Zugriffscode: " & _WorkerItem.ID_Storage, True)
 						End Select
 
@@ -145,7 +145,7 @@ Partial Public Class MBCSService
 
 						Select Case _WorkerItem.ID_WorkerTyp
 
-							Case eWorkerItemType.MultiBaseCS_Import
+							Case eWorkerItemType.Import_MBCS_File
 
 								_Import.FileName = _WorkerItem.FileName
 
@@ -153,7 +153,7 @@ Partial Public Class MBCSService
 								' stored, so the status query no longer finds it as open.
 								If Not System.IO.File.Exists(_WorkerItem.FileName) Then
 									_WorkerItem.AddLogErrorItem("Importdatei nicht vorhanden (" & _WorkerItem.FileName & ")")
-									_WorkerItem.ID_Status = eWorkerItemStatus.Error
+									_WorkerItem.ID_Status = eWorkerItemStatus.HasError
 									_WorkerItem.Store()
 									AddLog("Error: DoWork_WorkItems: Importdatei nicht vorhanden (" & _WorkerItem.FileName & ")", True, True)
 									AddLog("Import abgebrochen (Importfehler aufgetreten)", True)
@@ -176,15 +176,15 @@ Partial Public Class MBCSService
 								' imported as a database file.
 								Select Case IO.Path.GetExtension(_Import.FileName).Trim.ToLower
 									Case ".udl"
-										_Import.Type = eImportTypes.Import_MBCS_MultiBaseCS_Server
+										_Import.Type = eImportTypes.MBCS_UDL
 									Case Else
-										_Import.Type = eImportTypes.MBCS_MultiBaseCS
+										_Import.Type = eImportTypes.MBCS_File
 								End Select
 
-							Case eWorkerItemType.Import_Dropbox_Online
+							Case eWorkerItemType.Import_MBCS_Online
 								_Import.Properties_Import_MBCS_MultiBaseCS.MBCSStorage_ID_Storage = _WorkerItem.ID_Storage
 								_Import.Properties_Import_MBCS_MultiBaseCS.MBCSStorage_StoragePassword = _WorkerItem.StoragePassword
-								_Import.Type = eImportTypes.Import_MBCS_MultiBaseCS_Online
+								_Import.Type = eImportTypes.MBCS_Online
 
 						End Select
 
@@ -243,18 +243,18 @@ Partial Public Class MBCSService
 
 						' Start is stored before the job runs. A job that fails afterwards is
 						' then recorded against a started item.
-						_WorkerItem.ID_Status = eWorkerItemStatus.Start
+						_WorkerItem.ID_Status = eWorkerItemStatus.InWork
 						_WorkerItem.DateStarted = Now
 						_WorkerItem.Store()
 
-					Case eWorkerItemType.MBCS_MultiBaseCS_Export
+					Case eWorkerItemType.Export_MBCS_File
 						_Export = New clsExport
 						Select Case _WorkerItem.ID_WorkerTyp
-							Case eWorkerItemType.MBCS_MultiBaseCS_Export
+							Case eWorkerItemType.Export_MBCS_File
 								AddLog("Export gestartet: MultiBaseCS Datenbank: Dateiname: " & _WorkerItem.FileName, True)
 						End Select
 						With _Export
-							.Type = eExportTypes.Export_MBCS
+							.Type = eExportTypes.MBCS_MultiBaseCS
 							.ShowProgress = False
 							.Application = oServiceItem.Application
 							.FileName = _WorkerItem.FileName
@@ -264,8 +264,8 @@ Partial Public Class MBCSService
 
 						' The GUID and ID filters are set only when the item lists any.
 						' Otherwise the export keeps its own defaults.
-						If _WorkerItem.GetGUIDs(eTables.Observations).Count > 0 Then _Export.Observations.GUIDs = _WorkerItem.GetGUIDs(eTables.Observations)
-						If _WorkerItem.GetIDs(eTables.Observations).Count > 0 Then _Export.Observations_IDs = _WorkerItem.GetIDs(eTables.Observations)
+						If _WorkerItem.GetGUIDs(eTables.tblDaten).Count > 0 Then _Export.Observations.GUIDs = _WorkerItem.GetGUIDs(eTables.tblDaten)
+						If _WorkerItem.GetIDs(eTables.tblDaten).Count > 0 Then _Export.Observations_IDs = _WorkerItem.GetIDs(eTables.tblDaten)
 
 						With _Export.Properties_Export_MBCS_MultiBaseCS
 							.CreateIndexes = _WorkerItem.GetPropertyItem_Boolean("CreateIndexes")
@@ -316,7 +316,7 @@ Partial Public Class MBCSService
 						oServiceItem.Application.Set_GUID_Regionen_Export(_WorkerItem.GetPropertyItem_ListOfString("GUID_Regionen_Export"))
 						oServiceItem.Application.Set_GUID_Literatur_Export(_WorkerItem.GetPropertyItem_ListOfString("GUID_Literatur_Export"))
 
-						_WorkerItem.ID_Status = eWorkerItemStatus.Start
+						_WorkerItem.ID_Status = eWorkerItemStatus.InWork
 						_WorkerItem.DateStarted = Now
 						_WorkerItem.Store()
 
@@ -327,7 +327,7 @@ Partial Public Class MBCSService
 						With _Export
 							' The Excel observation export uses the Export_SDE type and is
 							' configured through Properties_Export_Excel_Beobachtungen.
-							.Type = eExportTypes.Export_SDE
+							.Type = eExportTypes.Excel_Beobachtungen
 							.ShowProgress = False
 							.Application = oServiceItem.Application
 							.FileName = _WorkerItem.FileName
@@ -335,8 +335,8 @@ Partial Public Class MBCSService
 							.IsShowExportResultMsgBox = False
 						End With
 
-						If _WorkerItem.GetGUIDs(eTables.Observations).Count > 0 Then _Export.Observations.GUIDs = _WorkerItem.GetGUIDs(eTables.Observations)
-						If _WorkerItem.GetIDs(eTables.Observations).Count > 0 Then _Export.Observations_IDs = _WorkerItem.GetIDs(eTables.Observations)
+						If _WorkerItem.GetGUIDs(eTables.tblDaten).Count > 0 Then _Export.Observations.GUIDs = _WorkerItem.GetGUIDs(eTables.tblDaten)
+						If _WorkerItem.GetIDs(eTables.tblDaten).Count > 0 Then _Export.Observations_IDs = _WorkerItem.GetIDs(eTables.tblDaten)
 
 						' EPSG falls back to 0 when the item has no such property.
 						_Export.EPSG = _WorkerItem.GetPropertyItem_Integer("EPSG", 0)
@@ -356,7 +356,7 @@ Partial Public Class MBCSService
 						' Disposing and clearing _Export here stops the run block from
 						' starting this export.
 						If _Export.Properties_Export_Excel_Beobachtungen.ShapeFieldList.Count = 0 Then
-							_WorkerItem.ID_Status = eWorkerItemStatus.Error
+							_WorkerItem.ID_Status = eWorkerItemStatus.HasError
 							_WorkerItem.AddLogErrorItem("Es sind keine Exportfelder definiert")
 							_WorkerItem.Store()
 							_Export.Dispose()
@@ -365,7 +365,7 @@ Partial Public Class MBCSService
 							Continue For
 						End If
 
-						_WorkerItem.ID_Status = eWorkerItemStatus.Start
+						_WorkerItem.ID_Status = eWorkerItemStatus.InWork
 						_WorkerItem.DateStarted = Now
 						_WorkerItem.Store()
 
@@ -374,7 +374,7 @@ Partial Public Class MBCSService
 
 						_Export = New clsExport
 						With _Export
-							.Type = eExportTypes.Export_Shape
+							.Type = eExportTypes.Shape_Beobachtungen
 							.ShowProgress = False
 							.Application = oServiceItem.Application
 							.FileName = _WorkerItem.FileName
@@ -382,8 +382,8 @@ Partial Public Class MBCSService
 							.IsShowExportResultMsgBox = False
 						End With
 
-						If _WorkerItem.GetGUIDs(eTables.Observations).Count > 0 Then _Export.Observations.GUIDs = _WorkerItem.GetGUIDs(eTables.Observations)
-						If _WorkerItem.GetIDs(eTables.Observations).Count > 0 Then _Export.Observations_IDs = _WorkerItem.GetIDs(eTables.Observations)
+						If _WorkerItem.GetGUIDs(eTables.tblDaten).Count > 0 Then _Export.Observations.GUIDs = _WorkerItem.GetGUIDs(eTables.tblDaten)
+						If _WorkerItem.GetIDs(eTables.tblDaten).Count > 0 Then _Export.Observations_IDs = _WorkerItem.GetIDs(eTables.tblDaten)
 
 						_Export.EPSG = _WorkerItem.GetPropertyItem_Integer("EPSG", 0)
 						With _Export.Properties_Export_Shape_Beobachtungen
@@ -404,7 +404,7 @@ Partial Public Class MBCSService
 						' Same rule as for Excel: no fields means Error, and _Export is
 						' cleared so nothing runs.
 						If _Export.Properties_Export_Shape_Beobachtungen.ShapeFieldList.Count = 0 Then
-							_WorkerItem.ID_Status = eWorkerItemStatus.Error
+							_WorkerItem.ID_Status = eWorkerItemStatus.HasError
 							_WorkerItem.AddLogErrorItem("Es sind keine Exportfelder definiert")
 							_WorkerItem.Store()
 							_Export.Dispose()
@@ -413,7 +413,7 @@ Partial Public Class MBCSService
 							Continue For
 						End If
 
-						_WorkerItem.ID_Status = eWorkerItemStatus.Start
+						_WorkerItem.ID_Status = eWorkerItemStatus.InWork
 						_WorkerItem.DateStarted = Now
 						_WorkerItem.Store()
 
@@ -437,7 +437,7 @@ Partial Public Class MBCSService
 					End Try
 
 					If Not bError Then
-						_WorkerItem.ID_Status = eWorkerItemStatus.Finished
+						_WorkerItem.ID_Status = eWorkerItemStatus.HasDone
 						_WorkerItem.DateFinished = Now
 						_WorkerItem.GUID_Export = _Export.GUID_Export
 						_WorkerItem.LogItems = _Export.ExportStatLogs
@@ -449,7 +449,7 @@ Partial Public Class MBCSService
 						AddLog("Export abgeschlossen (Status: erfolgreich)", True)
 					Else
 						' A failed export gets no DateFinished and no export GUID.
-						_WorkerItem.ID_Status = eWorkerItemStatus.Error
+						_WorkerItem.ID_Status = eWorkerItemStatus.HasError
 						AddLog("Export abgebrochen (Exportfehler aufgetreten)", True)
 					End If
 					_WorkerItem.Store()
@@ -465,7 +465,7 @@ Partial Public Class MBCSService
 						Select Case _Import.StartImport()
 							Case clsEnums.eImportResult.Successful
 
-								_WorkerItem.ID_Status = eWorkerItemStatus.Finished
+								_WorkerItem.ID_Status = eWorkerItemStatus.HasDone
 								_WorkerItem.DateFinished = Now
 								_WorkerItem.GUID_Import = _Import.GUID_Import
 								_WorkerItem.LogItems = _Import.ImportStatLogs
@@ -489,7 +489,7 @@ Partial Public Class MBCSService
 
 							Case clsEnums.eImportResult.NoImportData
 
-								_WorkerItem.ID_Status = eWorkerItemStatus.Finished
+								_WorkerItem.ID_Status = eWorkerItemStatus.HasDone
 								_WorkerItem.DateFinished = Now
 								_WorkerItem.GUID_Import = _Import.GUID_Import
 								_WorkerItem.LogItems = _Import.ImportStatLogs
@@ -511,10 +511,10 @@ Partial Public Class MBCSService
 								AddLog("Import abgeschlossen (Status: keine Daten importiert)", True)
 
 							Case clsEnums.eImportResult.Cancel
-								_WorkerItem.ID_Status = eWorkerItemStatus.Open
+								_WorkerItem.ID_Status = eWorkerItemStatus.Pending
 								AddLog("Import abgebrochen", True)
 							Case clsEnums.eImportResult.ImportError
-								_WorkerItem.ID_Status = eWorkerItemStatus.Error
+								_WorkerItem.ID_Status = eWorkerItemStatus.HasError
 								For Each ClsLogItem As clsLogItem In _Import.ImportErrors
 									_WorkerItem.AddLogErrorItem(ClsLogItem.ErrorMsg)
 								Next
@@ -542,7 +542,7 @@ Partial Public Class MBCSService
 			' even if the exception happened outside its own processing.
 			If Not _WorkerItem Is Nothing Then
 				_WorkerItem.AddLogErrorItem(ex.Message)
-				_WorkerItem.ID_Status = eWorkerItemStatus.Error
+				_WorkerItem.ID_Status = eWorkerItemStatus.HasError
 				_WorkerItem.Store()
 			End If
 			AddLog("Error: DoWork_WorkItems: " & ClsGlobalFunctions.GetExceptionText(ex), True, True)

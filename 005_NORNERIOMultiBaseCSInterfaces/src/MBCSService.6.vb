@@ -345,7 +345,7 @@ Partial Public Class MBCSService
             _DatenRegionen = New clsDatenRegionen(oServiceItem.Application)
             AddLog("DoWork: DatenRegionen", True, False)
             With _DatenRegionen
-              .Modus = clsDatenRegionen.eModus.Attributzuweisung
+              .Modus = clsDatenRegionen.eModus.ShapeFile
               ' The flag is copied as a Boolean value when the run starts. A cancel requested
               ' later is not passed on to the running calculation.
               .CancelRequested = _CancelRequested
@@ -373,7 +373,7 @@ Partial Public Class MBCSService
         _DatenRegionen = New clsDatenRegionen(oServiceItem.Application)
         AddLog("DoWork: DatenRegionen_Bundesland", True, False)
         With _DatenRegionen
-          .Modus = clsDatenRegionen.eModus.ShapeFieldBundesland
+          .Modus = clsDatenRegionen.eModus.Bundesland
           .CancelRequested = _CancelRequested
           .MaxDistance = oServiceItem.DatenRegionen_MaxDistance_Bundesland
           .IsShowProgress = False

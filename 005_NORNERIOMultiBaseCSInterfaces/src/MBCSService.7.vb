@@ -116,7 +116,7 @@ Partial Public Class MBCSService
                                                                True)
 
             ' Stored as the tick count of the local time, as text.
-            oServiceItem.Application.Database.Parameter.SetParameter(BaseClasses.clsEnums.eParameter.LetzteDatensicherung, CStr(Now.Ticks))
+            oServiceItem.Application.Database.Parameter.SetParameter(BaseClasses.clsEnums.eParameter.LastDataBaseBackup, CStr(Now.Ticks))
 
             If Not System.IO.File.Exists(oServiceItem.BackupPath & "\" & DateiName) Then
                 AddLog("Error: DoWork_Backup: Sicherung konnte nicht erstellt werden.", True, True)

@@ -17,7 +17,7 @@ Partial Public Class clsExport
             ' Going by the message shown, these two types write to the MultiBaseCS online
             ' storage, which is refused for an SQLite database. Every other DBMS falls through
             ' to the wizards below.
-            Case clsEnums.eExportTypes.exp_xlsamt, clsEnums.eExportTypes.exp_xlsam
+            Case clsEnums.eExportTypes.MBCS_Online, clsEnums.eExportTypes.MBCS_Online_MasterData
                 Select Case _App.Database.DBMS
 
                     Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLite
@@ -34,7 +34,7 @@ Partial Public Class clsExport
 
             Case clsEnums.eExportTypes.DarwinCore
 
-                Dim f As New frmAssiExportDarwinCore(_App)
+                Dim f As New Assistents.DevEx.frmAssiExportDarwinCore(_App)
                 With f
                     If .ShowDialog = DialogResult.OK Then
                         _FileName = .FileName
@@ -58,7 +58,7 @@ Partial Public Class clsExport
 
                 Return False
 
-            Case clsEnums.eExportTypes.exp_CSV_FFH_Bewertung_Arten
+            Case clsEnums.eExportTypes.CSV_KBS_Arten
 
                 ' The registry value name is "ExportFile_" followed by the numeric value of
                 ' _Type, so each export type remembers its own last path. The suggested file
@@ -68,12 +68,12 @@ Partial Public Class clsExport
                 ' A blank or whitespace-only file name counts as not confirmed.
                 If _FileName.Trim = "" Then Return False Else Return True
 
-            Case clsEnums.eExportTypes.exp_CSV_FFH_Bewertung_LRT
+            Case clsEnums.eExportTypes.CSV_KBS_LRT
 
                 _FileName = Application.ShowSaveFileDialog("Bewertungsmerkmale (LRT) exportieren", cRegistryName, "ExportFile_" & _Type, "CSV-Dateien (*.csv)|*.csv", 1, ".csv", Now.ToString("yyyy-MM-dd") & "_KBS_Parameter_LRT.csv")
                 If _FileName.Trim = "" Then Return False Else Return True
 
-            Case clsEnums.eExportTypes.MBCS_MultiBaseCS, clsEnums.eExportTypes.exp_xlsam
+            Case clsEnums.eExportTypes.MBCS_MultiBaseCS_MasterData, clsEnums.eExportTypes.MBCS_Online_MasterData
 
                 ' This is only ever set to True here, and in any other edition the existing
                 ' value is left as it was. It is set before the dialog opens, so it stays set
@@ -84,16 +84,16 @@ Partial Public Class clsExport
                 With f
 
                     Select Case _Type
-                        Case clsEnums.eExportTypes.MBCS_MultiBaseCS
-                            .MBCEExportModus = frmAssiExportMBCSMasterData.eMBCEExportModus.Zentralen
-                        Case clsEnums.eExportTypes.exp_xlsam
-                            .MBCEExportModus = frmAssiExportMBCSMasterData.eMBCEExportModus.Zentralen_Online
+                        Case clsEnums.eExportTypes.MBCS_MultiBaseCS_MasterData
+                            .MBCEExportModus = frmAssiExportMBCSMasterData.eMBCEExportModus.File
+                        Case clsEnums.eExportTypes.MBCS_Online_MasterData
+                            .MBCEExportModus = frmAssiExportMBCSMasterData.eMBCEExportModus.Online
                     End Select
 
                     If .ShowDialog = DialogResult.OK Then
 
                         Select Case _Type
-                            Case clsEnums.eExportTypes.MBCS_MultiBaseCS
+                            Case clsEnums.eExportTypes.MBCS_MultiBaseCS_MasterData
                                 _FileName = .FileName
                                 ' GetExtension includes the leading dot, and trimming and
                                 ' lower-casing make "Export.MBCE" match ".mbce". The .mbce and
@@ -119,7 +119,7 @@ Partial Public Class clsExport
                                 End Select
                             ' The online mode takes storage credentials instead of a file, so
                             ' _FileName keeps whatever it held before.
-                            Case clsEnums.eExportTypes.exp_xlsam
+                            Case clsEnums.eExportTypes.MBCS_Online_MasterData
                                 _Properties_Export_MBCS_MultiBaseCS.MBCSStorage_OnlineDescription = .StorageDescription
                                 _Properties_Export_MBCS_MultiBaseCS.MBCSStorage_OnlineEMail = .StorageEMail
                                 _Properties_Export_MBCS_MultiBaseCS.MBCSStorage_OnlinePassword = .StoragePassword
@@ -147,23 +147,23 @@ Partial Public Class clsExport
 
                 Return False
 
-            Case clsEnums.eExportTypes.exp_MBCS_MultiBaseCS_MBCE_BiotopKartierung, clsEnums.eExportTypes.exp_xlsamt
+            Case clsEnums.eExportTypes.MBCS_MultiBaseCS, clsEnums.eExportTypes.MBCS_Online
 
-                Dim f As New frmAssiExportMBCS(_App)
+                Dim f As New Assistents.DevEx.frmAssiExportMBCS(_App)
                 With f
 
                     Select Case _Type
-                        Case clsEnums.eExportTypes.exp_MBCS_MultiBaseCS_MBCE_BiotopKartierung
-                            .MBCEExportModus = frmAssiExportMBCS.eMBCEExportModus.Zentralen
-                        Case clsEnums.eExportTypes.exp_xlsamt
-                            .MBCEExportModus = frmAssiExportMBCS.eMBCEExportModus.Zentralen_Online
+                        Case clsEnums.eExportTypes.MBCS_MultiBaseCS
+                            .MBCEExportModus = Assistents.DevEx.frmAssiExportMBCS.eMBCEExportModus.File
+                        Case clsEnums.eExportTypes.MBCS_Online
+                            .MBCEExportModus = Assistents.DevEx.frmAssiExportMBCS.eMBCEExportModus.Online
                     End Select
 
                     If .ShowDialog = DialogResult.OK Then
 
                         Select Case _Type
 
-                            Case clsEnums.eExportTypes.exp_MBCS_MultiBaseCS_MBCE_BiotopKartierung
+                            Case clsEnums.eExportTypes.MBCS_MultiBaseCS
 
                                 _FileName = .FileName
                                 ' This wizard recognises only .mbce, .mbcex and .xml. Any
@@ -183,7 +183,7 @@ Partial Public Class clsExport
 
                             ' As in the master data branch, the online mode stores credentials
                             ' and leaves _FileName unchanged.
-                            Case clsEnums.eExportTypes.exp_xlsamt
+                            Case clsEnums.eExportTypes.MBCS_Online
 
                                 _Properties_Export_MBCS_MultiBaseCS.MBCSStorage_OnlineDescription = .StorageDescription
                                 _Properties_Export_MBCS_MultiBaseCS.MBCSStorage_OnlineEMail = .StorageEMail
@@ -236,7 +236,7 @@ Partial Public Class clsExport
 
             Case clsEnums.eExportTypes.CSV_Wolf
 
-                Dim f As New frmAssiExportCSVWolf(_App)
+                Dim f As New Assistents.DevEx.frmAssiExportCSVWolf(_App)
                 With f
 
                     If .ShowDialog = DialogResult.OK Then
@@ -257,9 +257,9 @@ Partial Public Class clsExport
 
                 Return False
 
-            Case clsEnums.eExportTypes.exp_FFH_PDF_ARTEN
+            Case clsEnums.eExportTypes.PDF_FFH_Arten
 
-                Dim f As New frmAssiExportFFHPDF(_App)
+                Dim f As New Assistents.DevEx.frmAssiExportFFHPDF(_App)
                 With f
                     .ExportType = clsEnums.eFFHExportType.Arten
 
@@ -283,9 +283,9 @@ Partial Public Class clsExport
 
                 Return False
 
-            Case clsEnums.eExportTypes.exp_FFH_PDF_LRT
+            Case clsEnums.eExportTypes.PDF_FFH_LRT
 
-                Dim f As New frmAssiExportFFHPDF(_App)
+                Dim f As New Assistents.DevEx.frmAssiExportFFHPDF(_App)
                 With f
                     .ExportType = clsEnums.eFFHExportType.LRT
 
@@ -306,9 +306,9 @@ Partial Public Class clsExport
 
                 Return False
 
-            Case clsEnums.eExportTypes.exp_FFH_Excel_MonitoringArten
+            Case clsEnums.eExportTypes.Excel_FFH_Bewertungen_Arten
 
-                Dim f As New frmAssiExportFFHExcel(_App)
+                Dim f As New Assistents.DevEx.frmAssiExportFFHExcel(_App)
                 With f
 
                     If .ShowDialog = DialogResult.OK Then
@@ -326,9 +326,9 @@ Partial Public Class clsExport
 
                 Return False
 
-            Case clsEnums.eExportTypes.exp_FFH_Excel_MonitoringLRT
+            Case clsEnums.eExportTypes.Excel_FFH_Bewertungen_LRT
 
-                Dim f As New frmAssiExportFFHExcel(_App)
+                Dim f As New Assistents.DevEx.frmAssiExportFFHExcel(_App)
                 With f
 
                     If .ShowDialog = DialogResult.OK Then
@@ -344,7 +344,7 @@ Partial Public Class clsExport
 
                 Return False
 
-            Case clsEnums.eExportTypes.exp_Table
+            Case clsEnums.eExportTypes.Table
 
                 Dim f As New frmAssiExportTable(_App)
                 With f
@@ -395,7 +395,7 @@ Partial Public Class clsExport
 
             Case clsEnums.eExportTypes.MDB_Bundeslandvorkommen
 
-                Dim f As New frmAssiExportBundeslandvorkommen(_App)
+                Dim f As New Assistents.DevEx.frmAssiExportBundeslandvorkommen(_App)
                 With f
 
                     If .ShowDialog = DialogResult.OK Then
@@ -408,7 +408,7 @@ Partial Public Class clsExport
 
                 Return False
 
-            Case clsEnums.eExportTypes.Shape_Beobachtungen, clsEnums.eExportTypes.exp_Shape_RaumBeo_Beobachtungen
+            Case clsEnums.eExportTypes.Shape_Beobachtungen, clsEnums.eExportTypes.GeoPackage_Beobachtungen
 
                 ' The field list is rebuilt from scratch on every call, before the dialog
                 ' opens. A list edited in an earlier run is therefore not carried over, and
@@ -436,7 +436,7 @@ Partial Public Class clsExport
                     ' Both shape types share the same settings object and field list; only the
                     ' wizard's mode differs.
                     Select Case _Type
-                        Case clsEnums.eExportTypes.exp_Shape_RaumBeo_Beobachtungen
+                        Case clsEnums.eExportTypes.GeoPackage_Beobachtungen
                             .Type = frmAssiExportShape.eExportAssiType.Shape_RaumBeo_Beobachtungen
                         Case Else
                             .Type = frmAssiExportShape.eExportAssiType.Shape_Beobachtungen
@@ -465,7 +465,7 @@ Partial Public Class clsExport
 
                 Return False
 
-            Case clsEnums.eExportTypes.exp_XLS_Beobachtungen
+            Case clsEnums.eExportTypes.Excel_Beobachtungen
 
                 ' This is the same rebuild as for the shape export, but with the Excel field
                 ' list type. It replaces the previous list even on cancel.
@@ -543,7 +543,7 @@ Partial Public Class clsExport
 
                 Return False
 
-            Case clsEnums.eExportTypes.exp_Shape_Raster
+            Case clsEnums.eExportTypes.Shape_Raster
 
                 Dim f As New frmAssiExportShape(_App)
                 With f
@@ -566,7 +566,7 @@ Partial Public Class clsExport
 
                 Return False
 
-            Case clsEnums.eExportTypes.exp_Shape_Orte, clsEnums.eExportTypes.exp_Shape_RaumBeo_Orte
+            Case clsEnums.eExportTypes.Shape_Orte, clsEnums.eExportTypes.GeoPackage_Orte
 
                 ' Place lists take only place details, shape data and details; the
                 ' observation-specific flags are not set here.
@@ -585,7 +585,7 @@ Partial Public Class clsExport
 
                     'NEU: Raumbeo
                     Select Case _Type
-                        Case clsEnums.eExportTypes.exp_Shape_RaumBeo_Orte
+                        Case clsEnums.eExportTypes.GeoPackage_Orte
                             .Type = frmAssiExportShape.eExportAssiType.Shape_RaumBeo_Orte
                         Case Else
                             .Type = frmAssiExportShape.eExportAssiType.Shape_Orte
@@ -609,7 +609,7 @@ Partial Public Class clsExport
                 End With
 
 
-            Case clsEnums.eExportTypes.exp_Shape_Orte_Transponiert
+            Case clsEnums.eExportTypes.Shape_Orte_Transponiert
 
                 _Properties_Export_Shape_Orte_Transponiert.ShapeFieldList = New clsShapeFieldList(_App)
                 With _Properties_Export_Shape_Orte_Transponiert.ShapeFieldList
@@ -658,9 +658,9 @@ Partial Public Class clsExport
                     End If
                 End With
 
-            Case clsEnums.eExportTypes.exp_BatBase_Mark
+            Case clsEnums.eExportTypes.Mark_BatBase
 
-                Dim f As New frmAssiExportMark(_App)
+                Dim f As New Assistents.DevEx.frmAssiExportMark(_App)
                 With f
 
                     If .ShowDialog = DialogResult.OK Then
@@ -683,9 +683,9 @@ Partial Public Class clsExport
                     End If
                 End With
 
-            Case clsEnums.eExportTypes.exp_CSV_BatBase_OC
+            Case clsEnums.eExportTypes.CSV_BatBase
 
-                Dim f As New frmAssiExportCSVBatBase(_App)
+                Dim f As New Assistents.DevEx.frmAssiExportCSVBatBase(_App)
                 With f
 
                     If .ShowDialog = DialogResult.OK Then
@@ -715,7 +715,7 @@ Partial Public Class clsExport
                     End If
                 End With
 
-            Case clsEnums.eExportTypes.exp_Shape_Verbreitungsgebiet
+            Case clsEnums.eExportTypes.Shape_Verbreitungsgebiet
 
                 Dim f As New frmAssiExportShape(_App)
                 With f
@@ -731,7 +731,7 @@ Partial Public Class clsExport
                     End If
                 End With
 
-            Case clsEnums.eExportTypes.exp_XML_Beobachtungen
+            Case clsEnums.eExportTypes.XML_Beobachtungen
 
                 ' The field list depends on Export_Type, which must already be set on the
                 ' settings before this call. Std, KBS and RaumBeo get a list without place
@@ -802,7 +802,7 @@ Partial Public Class clsExport
 
                 Return False
 
-            Case clsEnums.eExportTypes.exp_xml_HabidesPlus
+            Case clsEnums.eExportTypes.XML_Habides_Plus
 
                 Dim f As New frmAssiExportHabidesPlus(_App)
                 With f
@@ -869,7 +869,7 @@ Partial Public Class clsExport
                 Return False
 
 
-            Case clsEnums.eExportTypes.exp_XML_FFH_Monitoring_Arten
+            Case clsEnums.eExportTypes.XML_BFN_Monitoring_Arten
 
                 Dim f As New frmAssiExportFFH(_App)
                 With f
@@ -896,11 +896,11 @@ Partial Public Class clsExport
                 Return False
 
 
-            Case clsEnums.eExportTypes.exp_XML_FFH_Monitoring_Art_Bulk
+            Case clsEnums.eExportTypes.XML_BFN_Monitoring_Arten_Bulk
 
-                Dim f As New frmAssiExportFFHBulk(_App)
+                Dim f As New Assistents.DevEx.frmAssiExportFFHBulk(_App)
                 With f
-                    .ExportType = frmAssiExportFFHBulk.eType.Arten
+                    .ExportType = Assistents.DevEx.frmAssiExportFFHBulk.eType.Arten
 
                     If .ShowDialog = DialogResult.OK Then
                         _Properties_Export_XML_Monitoring_Art_Bulk.FolderPath = .FolderPath
@@ -913,7 +913,7 @@ Partial Public Class clsExport
 
                 Return False
 
-            Case clsEnums.eExportTypes.exp_XML_FFH_Monitoring_LRT
+            Case clsEnums.eExportTypes.XML_BFN_Monitoring_LRT
 
                 Dim f As New frmAssiExportFFH(_App)
                 With f
@@ -936,11 +936,11 @@ Partial Public Class clsExport
 
                 Return False
 
-            Case clsEnums.eExportTypes.exp_XML_FFH_Monitoring_LRT_Bulk
+            Case clsEnums.eExportTypes.XML_BFN_Monitoring_LRT_Bulk
 
-                Dim f As New frmAssiExportFFHBulk(_App)
+                Dim f As New Assistents.DevEx.frmAssiExportFFHBulk(_App)
                 With f
-                    .ExportType = frmAssiExportFFHBulk.eType.LRT
+                    .ExportType = Assistents.DevEx.frmAssiExportFFHBulk.eType.LRT
 
                     If .ShowDialog = DialogResult.OK Then
                         _Properties_Export_XML_Monitoring_LRT_Bulk.FolderPath = .FolderPath
@@ -953,11 +953,11 @@ Partial Public Class clsExport
 
                 Return False
 
-            Case clsEnums.eExportTypes.exp_Shape_FFH_Monitoring_ARTEN
+            Case clsEnums.eExportTypes.Shape_BFN_Monitoring_Arten
 
-                Dim f As New frmAssiExportFFHShape(_App)
+                Dim f As New Assistents.DevEx.frmAssiExportFFHShape(_App)
                 With f
-                    .ExportType = frmAssiExportFFHShape.eType.Arten
+                    .ExportType = Assistents.DevEx.frmAssiExportFFHShape.eType.Arten
 
                     If .ShowDialog = DialogResult.OK Then
                         _FileName = .FileName
@@ -965,7 +965,7 @@ Partial Public Class clsExport
 
                         ' The stored export type is the wizard's own enum value, fixed by the
                         ' branch rather than read back from the dialog.
-                        _Properties_Export_Shape_Monitoring.ExportType = frmAssiExportFFHShape.eType.Arten
+                        _Properties_Export_Shape_Monitoring.ExportType = Assistents.DevEx.frmAssiExportFFHShape.eType.Arten
                         _Properties_Export_Shape_Monitoring.Jahr = .Jahr
                         _Properties_Export_Shape_Monitoring.OnlyBundesmonitoring = .OnlyBundesmonitoring
                         _Properties_Export_Shape_Monitoring.LayerName = .Layername
@@ -976,16 +976,16 @@ Partial Public Class clsExport
 
                 Return False
 
-            Case clsEnums.eExportTypes.exp_Shape_FFH_Monitoring_LRT
+            Case clsEnums.eExportTypes.Shape_BFN_Monitoring_LRT
 
-                Dim f As New frmAssiExportFFHShape(_App)
+                Dim f As New Assistents.DevEx.frmAssiExportFFHShape(_App)
                 With f
-                    .ExportType = frmAssiExportFFHShape.eType.LRT
+                    .ExportType = Assistents.DevEx.frmAssiExportFFHShape.eType.LRT
 
                     If .ShowDialog = DialogResult.OK Then
                         _FileName = .FileName
                         _EPSG = .EPSG
-                        _Properties_Export_Shape_Monitoring.ExportType = frmAssiExportFFHShape.eType.LRT
+                        _Properties_Export_Shape_Monitoring.ExportType = Assistents.DevEx.frmAssiExportFFHShape.eType.LRT
                         _Properties_Export_Shape_Monitoring.Jahr = .Jahr
                         _Properties_Export_Shape_Monitoring.OnlyBundesmonitoring = .OnlyBundesmonitoring
                         _Properties_Export_Shape_Monitoring.LayerName = .Layername
@@ -996,11 +996,11 @@ Partial Public Class clsExport
 
                 Return False
 
-            Case clsEnums.eExportTypes.exp_Excel_FFH_Monitoring_Artenverbreitung
+            Case clsEnums.eExportTypes.Excel_BFN_Monitoring_Arten_Verbreitung
 
-                Dim f As New frmAssiExportFFHVerbreitung(_App)
+                Dim f As New Assistents.DevEx.frmAssiExportFFHVerbreitung(_App)
                 With f
-                    .ExportType = frmAssiExportFFHVerbreitung.eType.Arten
+                    .ExportType = Assistents.DevEx.frmAssiExportFFHVerbreitung.eType.Arten
 
                     If .ShowDialog = DialogResult.OK Then
                         _FileName = .Filename
@@ -1043,7 +1043,7 @@ Partial Public Class clsExport
                     End If
                 End With
 
-            Case clsEnums.eExportTypes.exp_XML_BirdBase
+            Case clsEnums.eExportTypes.BirdBase
 
                 Dim f As New frmAssiExportBirdBase(_App)
                 With f
@@ -1099,9 +1099,9 @@ Partial Public Class clsExport
                         End With
                 End Select
 
-            Case clsEnums.eExportTypes.exp_REST_Cloud
+            Case clsEnums.eExportTypes.MBCS_Cloud
 
-                Dim f As New frmAssiExportCloud(_App)
+                Dim f As New Assistents.DevEx.frmAssiExportCloud(_App)
                 With f
                     .Application = _App
                     If .ShowDialog = DialogResult.OK Then
@@ -1129,7 +1129,7 @@ Partial Public Class clsExport
 
             Case clsEnums.eExportTypes.REST_InSax
 
-                Dim f As New frmAssiExportInSax(_App)
+                Dim f As New Assistents.DevEx.frmAssiExportInSax(_App)
                 With f
                     .Application = _App
                     If .ShowDialog = DialogResult.OK Then
@@ -1170,7 +1170,7 @@ Partial Public Class clsExport
                 End With
 
             Case clsEnums.eExportTypes.REST_Batlas
-                Dim f As New frmAssiExportBatlas(_App)
+                Dim f As New Assistents.DevEx.frmAssiExportBatlas(_App)
                 With f
                     .Application = _App
                     If .ShowDialog = DialogResult.OK Then
@@ -1215,7 +1215,7 @@ Partial Public Class clsExport
                     End If
                 End With
 
-            Case clsEnums.eExportTypes.exp_Insectis
+            Case clsEnums.eExportTypes.MDB_Insectis
 
                 Dim f As New frmAssiExportMDBInsectis(_App)
                 With f

@@ -313,7 +313,7 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
       If _Progress IsNot Nothing Then _Progress.PerformStepMaster()
 
       If Properties.FFH_ExportData = True Then
-        If ExportTable(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.FFH_Gruppe) = False Then Return False
+        If ExportTable(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.tblFFHBewertung) = False Then Return False
       End If
 
       If _WorkState = eExportState.CancelQuestioned Then
@@ -325,7 +325,7 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
       If _Progress IsNot Nothing Then _Progress.PerformStepMaster()
 
       If Properties.FFH_ExportData = True Then
-        If ExportTable(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.FFH_Taxon) = False Then Return False
+        If ExportTable(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.tblFFHLRTBewertung) = False Then Return False
       End If
 
       If _WorkState = eExportState.CancelQuestioned Then
@@ -336,7 +336,7 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
 
       If _Progress IsNot Nothing Then _Progress.PerformStepMaster()
 
-      If ExportTable(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.User) = False Then Return False
+      If ExportTable(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.tblRingserien) = False Then Return False
 
       If _WorkState = eExportState.CancelQuestioned Then
         _WorkState = eExportState.NoWork
@@ -349,7 +349,7 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
       ' The Beobachtungen table is exported only when deleted observations are to be exported as
       ' well.
       If Me.Properties.ExportDeleted_Beobachtungen = True Then
-        If ExportTable(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.Beobachtungen) = False Then Return False
+        If ExportTable(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.tblTrash) = False Then Return False
       End If
 
       If _WorkState = eExportState.CancelQuestioned Then
@@ -359,7 +359,7 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
       End If
 
       If _Progress IsNot Nothing Then _Progress.PerformStepMaster()
-      If ExportTable(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.Vorkommen) = False Then Return False
+      If ExportTable(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.tblDaten) = False Then Return False
 
       If _WorkState = eExportState.CancelQuestioned Then
         _WorkState = eExportState.NoWork
@@ -373,7 +373,7 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
       ' Update_Regionen run before the Ort and Teiltaxon steps. Keep this order when adding
       ' tables.
       Update_Atlas()
-      If ExportTable(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.Atlas) = False Then Return False
+      If ExportTable(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.tblAtlas) = False Then Return False
 
       If _WorkState = eExportState.CancelQuestioned Then
         _WorkState = eExportState.NoWork
@@ -383,7 +383,7 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
 
       If _Progress IsNot Nothing Then _Progress.PerformStepMaster()
       Update_Herkunft()
-      If ExportTable(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.Herkunft) = False Then Return False
+      If ExportTable(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.tblHerkunft) = False Then Return False
 
       If _WorkState = eExportState.CancelQuestioned Then
         _WorkState = eExportState.NoWork
@@ -395,7 +395,7 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
 
       Update_Sammlung()
 
-      If ExportTable(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.ErfassungOriginal) = False Then Return False
+      If ExportTable(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.tblSammlung) = False Then Return False
 
       If _WorkState = eExportState.CancelQuestioned Then
         _WorkState = eExportState.NoWork
@@ -414,7 +414,7 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
 
       If _Progress IsNot Nothing Then _Progress.PerformStepMaster()
 
-      If ExportTable(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.Ort) = False Then Return False
+      If ExportTable(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.tblGeometrie) = False Then Return False
 
       If _WorkState = eExportState.CancelQuestioned Then
         _WorkState = eExportState.NoWork
@@ -433,7 +433,7 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
 
       If _Progress IsNot Nothing Then _Progress.PerformStepMaster()
 
-      If ExportTable(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.Teiltaxon) = False Then Return False
+      If ExportTable(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.tblRegionen) = False Then Return False
 
       If _WorkState = eExportState.CancelQuestioned Then
         _WorkState = eExportState.NoWork
@@ -443,7 +443,7 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
 
       If _Progress IsNot Nothing Then _Progress.PerformStepMaster()
 
-      If ExportTable(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.Taxon) = False Then Return False
+      If ExportTable(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.tblArten) = False Then Return False
 
       If _WorkState = eExportState.CancelQuestioned Then
         _WorkState = eExportState.NoWork
@@ -453,7 +453,7 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
 
       If _Progress IsNot Nothing Then _Progress.PerformStepMaster()
 
-      If ExportTable(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.TaxonomischeEinheit) = False Then Return False
+      If ExportTable(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.tblRinge) = False Then Return False
 
       If _WorkState = eExportState.CancelQuestioned Then
         _WorkState = eExportState.NoWork
@@ -464,7 +464,7 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
       If _Progress IsNot Nothing Then _Progress.PerformStepMaster()
       Update_Beobachter()
 
-      If ExportTable(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.Beobachter) = False Then Return False
+      If ExportTable(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.tblBeobachter) = False Then Return False
 
       If _WorkState = eExportState.CancelQuestioned Then
         _WorkState = eExportState.NoWork
@@ -474,7 +474,7 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
 
       If _Progress IsNot Nothing Then _Progress.PerformStepMaster()
 
-      If ExportTable(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.Sites) = False Then Return False
+      If ExportTable(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.tblAufnahme) = False Then Return False
 
       If _WorkState = eExportState.CancelQuestioned Then
         _WorkState = eExportState.NoWork
@@ -485,7 +485,7 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
       If _Progress IsNot Nothing Then _Progress.PerformStepMaster()
       Update_Literatur()
 
-      If ExportTable(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.Quellen) = False Then Return False
+      If ExportTable(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.tblLiteratur) = False Then Return False
 
       If _WorkState = eExportState.CancelQuestioned Then
         _WorkState = eExportState.NoWork
@@ -493,7 +493,7 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
         Return False
       End If
       If _Progress IsNot Nothing Then _Progress.PerformStepMaster()
-      If ExportTable(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.LinkVorkommenQuelle) = False Then Return False
+      If ExportTable(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.tblLiteraturMapping) = False Then Return False
 
       If _WorkState = eExportState.CancelQuestioned Then
         _WorkState = eExportState.NoWork
@@ -501,7 +501,7 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
         Return False
       End If
       If _Progress IsNot Nothing Then _Progress.PerformStepMaster()
-      If ExportTable(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.ErfassungModule) = False Then Return False
+      If ExportTable(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.tblFilesMapping) = False Then Return False
 
       If _WorkState = eExportState.CancelQuestioned Then
         _WorkState = eExportState.NoWork
@@ -510,7 +510,7 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
       End If
       If _Progress IsNot Nothing Then _Progress.PerformStepMaster()
       If Me.Properties.ExportDeleted_Beobachtungen = True Then
-        If ExportTable(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.ErfassungOriginal_Deleted) = False Then Return False
+        If ExportTable(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.tblDeletedRecords) = False Then Return False
       End If
 
       If _WorkState = eExportState.CancelQuestioned Then
@@ -564,12 +564,12 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
                   Continue For
                 Else
                   Select Case tblMaster.Table(i).Table
-                    Case NORNERIO.MultiBaseCS.Tables.clsTables.eTables.Geologie,
-                      NORNERIO.MultiBaseCS.Tables.clsTables.eTables.Geodaten,
-                      NORNERIO.MultiBaseCS.Tables.clsTables.eTables.Geodaten_Punkte,
-                      NORNERIO.MultiBaseCS.Tables.clsTables.eTables.Karte,
-                      NORNERIO.MultiBaseCS.Tables.clsTables.eTables.Informationen,
-                      NORNERIO.MultiBaseCS.Tables.clsTables.eTables.Klassifizierung
+                    Case NORNERIO.MultiBaseCS.Tables.clsTables.eTables.tblDescriptionRefListItems,
+                      NORNERIO.MultiBaseCS.Tables.clsTables.eTables.tblGeographicItems,
+                      NORNERIO.MultiBaseCS.Tables.clsTables.eTables.tblOrtssuche,
+                      NORNERIO.MultiBaseCS.Tables.clsTables.eTables.tblArtenImages,
+                      NORNERIO.MultiBaseCS.Tables.clsTables.eTables.tblArtenMemos,
+                      NORNERIO.MultiBaseCS.Tables.clsTables.eTables.tblArtenMemosBundesland
                       Continue For
                   End Select
                 End If

@@ -80,9 +80,9 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
             End If
 
             If Not _Progress Is Nothing Then
-                _ExportResult = _Files.FilesToMBFiles(_FileName_WithExt, BaseClasses.clsFiles.eExportType.MBFILESX, _Progress)
+                _ExportResult = _Files.FilesToMBFiles(_FileName_WithExt, BaseClasses.clsFiles.eExportType.All, _Progress)
             Else
-                _ExportResult = _Files.FilesToMBFiles(_FileName_WithExt, BaseClasses.clsFiles.eExportType.MBFILESX, Nothing)
+                _ExportResult = _Files.FilesToMBFiles(_FileName_WithExt, BaseClasses.clsFiles.eExportType.All, Nothing)
             End If
 
             ' A packing failure is reported through the return value, not by throwing. Every
@@ -401,7 +401,7 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
             _GUIDs_Orte.Clear()
 
             If Properties.ExportDeleted_Masterdata Then
-                AddDeletedItems(Tables.clsTables.eTables.tblOrte, GUIDs_OrteUndGebiete)
+                AddDeletedItems(Tables.clsTables.eTables.tblGeometrie, GUIDs_OrteUndGebiete)
             End If
 
             If GUIDs_OrteUndGebiete.Count = 0 Then

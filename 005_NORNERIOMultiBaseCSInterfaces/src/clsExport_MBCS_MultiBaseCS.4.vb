@@ -18,9 +18,9 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
   ''' over the GUID list, and the GUID list is used only when the ID list is blank.
   ''' </summary>
   Private Function ExportTableEx(ByRef Table As clsTables.eTables,
-                                ByRef GUIDsINSQL As String,
-                                ByRef IDsINSQL As String,
-                                ByVal PerformProgressSteps As Boolean, Optional ByVal ID_Tag As Integer = 0) As Boolean
+                                Optional ByRef GUIDsINSQL As String = "",
+                                Optional ByRef IDsINSQL As String = "",
+                                Optional ByVal PerformProgressSteps As Boolean = False, Optional ByVal ID_Tag As Integer = 0) As Boolean
 
     ' Stays Nothing until a branch loads data; the Finally block disposes whatever it holds at
     ' exit.
@@ -351,7 +351,7 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
 
         ' The enum member tblZusatzDaten maps to the database table tblDatenZusatz, which every
         ' query in this branch names.
-        Case clsTables.eTables.tblZusatzDaten
+        Case clsTables.eTables.tblDatenZusatz
           If GUIDsINSQL.Trim = "" AndAlso IDsINSQL.Trim = "" Then
             If Properties.IsUseVerwendung Then
               If Properties.IsExportBehoerdenintern Then
@@ -366,7 +366,7 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
           Else
             DS = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT * FROM tblDatenZusatz WHERE tblDatenZusatz.GUID_Daten IN (" & GUIDsINSQL.Trim & ")", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, False, 0)
           End If
-          If Not CopyDataset(DS, clsTables.eTables.tblZusatzDaten, PerformProgressSteps) Then Return False
+          If Not CopyDataset(DS, clsTables.eTables.tblDatenZusatz, PerformProgressSteps) Then Return False
 
         Case clsTables.eTables.tblKorrekturInformationen
           If GUIDsINSQL.Trim = "" AndAlso IDsINSQL.Trim = "" Then

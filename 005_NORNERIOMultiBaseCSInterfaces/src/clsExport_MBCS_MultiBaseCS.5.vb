@@ -153,32 +153,32 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
                                         If strID_Data.Trim <> "" Then
 
                                             ' Export tblDaten_DS
-                                            ExportTableEx(clsTables.eTables.tblDaten_DS, "", strID_Data, False)
+                                            ExportTableEx(clsTables.eTables.tblDetails, "", strID_Data, False)
                                             If _HasWorkError Then
                                                 Exit For
                                             End If
 
                                             ' Export tblLock
-                                            ExportTableEx(clsTables.eTables.tblSperren, "", strID_Data, False)
+                                            ExportTableEx(clsTables.eTables.tblNestVerweise, "", strID_Data, False)
                                             If _HasWorkError Then
                                                 Exit For
                                             End If
 
                                             ' Export tblMarkerOccured
-                                            ExportTableEx(clsTables.eTables.tblMarkerOccured, "", strID_Data, False)
+                                            ExportTableEx(clsTables.eTables.tblRingnummerHistory, "", strID_Data, False)
                                             If _HasWorkError Then
                                                 Exit For
                                             End If
 
 
                                             ' Export tblCommentOccured
-                                            ExportTableEx(clsTables.eTables.tblCommentOccured, "", strID_Data, False)
+                                            ExportTableEx(clsTables.eTables.tblKorrekturInformationen, "", strID_Data, False)
                                             If _HasWorkError Then
                                                 Exit For
                                             End If
 
                                             ' Export tblAttribute
-                                            ExportTableEx(clsTables.eTables.tblAttribute, "", strID_Data, False)
+                                            ExportTableEx(clsTables.eTables.tblDatenAnzahl, "", strID_Data, False)
                                             If _HasWorkError Then
                                                 Exit For
                                             End If
@@ -190,7 +190,7 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
                                             End If
 
                                             ' Export tblAttributeFields
-                                            ExportTableEx(clsTables.eTables.tblAttributeFields, "", strID_Data, False)
+                                            ExportTableEx(clsTables.eTables.tblMonitoringDaten, "", strID_Data, False)
                                             If _HasWorkError Then
                                                 Exit For
                                             End If
@@ -203,7 +203,7 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
 
                                             ' Export MasterData tblKorrekturelemente
                                             If Properties.ExportKorrekturElemente Then
-                                                ExportTableEx(clsTables.eTables.tblKorrektur_Elemente, "", strID_Data, False, 1)
+                                                ExportTableEx(clsTables.eTables.tblKorrekturElemente, "", strID_Data, False, 1)
                                                 If _HasWorkError Then
                                                     Exit For
                                                 End If
@@ -326,7 +326,7 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
                                     Select Case Application.Database.DBMS
                                         Case Enums.eDBMS.eSQLite
 
-                                            lstGUID_Data = (From r In objDS.Tables(0) Select r.Field(Of Guid)("GUID_Daten").ToString).ToList
+                                            lstGUID_Data = (From r In objDS.Tables(0) Select s = r.Field(Of Guid)("GUID_Daten").ToString).ToList
                                         Case Else
 
                                             lstGUID_Data = (From r In objDS.Tables(0) Select r.Field(Of String)("GUID_Daten")).ToList
@@ -382,31 +382,31 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
                                             End If
 
                                             ' Export tblDaten_DS
-                                            ExportTableEx(clsTables.eTables.tblDaten_DS, strID_Data, "", False)
+                                            ExportTableEx(clsTables.eTables.tblDetails, strID_Data, "", False)
                                             If _HasWorkError Then
                                                 Exit For
                                             End If
 
                                             ' Export tblLock
-                                            ExportTableEx(clsTables.eTables.tblSperren, strID_Data, "", False)
+                                            ExportTableEx(clsTables.eTables.tblNestVerweise, strID_Data, "", False)
                                             If _HasWorkError Then
                                                 Exit For
                                             End If
 
                                             ' Export tblMarkerOccured
-                                            ExportTableEx(clsTables.eTables.tblMarkerOccured, strID_Data, "", False)
+                                            ExportTableEx(clsTables.eTables.tblRingnummerHistory, strID_Data, "", False)
                                             If _HasWorkError Then
                                                 Exit For
                                             End If
 
                                             ' Export tblCommentOccured
-                                            ExportTableEx(clsTables.eTables.tblCommentOccured, strID_Data, "", False)
+                                            ExportTableEx(clsTables.eTables.tblKorrekturInformationen, strID_Data, "", False)
                                             If _HasWorkError Then
                                                 Exit For
                                             End If
 
                                             ' Export tblAttribute
-                                            ExportTableEx(clsTables.eTables.tblAttribute, strID_Data, "", False)
+                                            ExportTableEx(clsTables.eTables.tblDatenAnzahl, strID_Data, "", False)
                                             If _HasWorkError Then
                                                 Exit For
                                             End If
@@ -417,14 +417,14 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
                                                 Exit For
                                             End If
 
-                                            ExportTableEx(clsTables.eTables.tblAttributeFields, strID_Data, "", False)
+                                            ExportTableEx(clsTables.eTables.tblMonitoringDaten, strID_Data, "", False)
                                             If _HasWorkError Then
                                                 Exit For
                                             End If
 
                                             ' Export MasterData tblKorrekturelemente
                                             If Properties.ExportKorrekturElemente Then
-                                                ExportTableEx(clsTables.eTables.tblKorrektur_Elemente, strID_Data, "", False, 1)
+                                                ExportTableEx(clsTables.eTables.tblKorrekturElemente, strID_Data, "", False, 1)
                                                 If _HasWorkError Then
                                                     Exit For
                                                 End If
@@ -591,9 +591,9 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
                     End If
 
                     ' BUNDESLAND
-                    If Properties.FFH_Bundesland <> enumBundesland.Unknown Then
+                    If Properties.FFH_Bundesland <> 0 Then
                         If strIDs.Length > 0 Then strIDs.Append(" AND ")
-                        Dim strBL As String = _App.NetObjects.Functions.GetFFHBundeslandCode(Properties.FFH_Bundesland)
+                        Dim strBL As String = GetFFHBundeslandCode(Properties.FFH_Bundesland)
                         strIDs.Append("tblFFHBewertung.GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrie WHERE ID_Ort_FFH_BfN LIKE '%-" & strBL & "-%' OR GUID_Parent IN (SELECT GUID_Ort FROM tblGeometrie WHERE ID_Ort_FFH_BfN LIKE '%-" & strBL & "-%'))")
                     End If
 
@@ -776,9 +776,9 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
                     End If
 
                     ' BUNDESLAND
-                    If Properties.FFH_Bundesland <> enumBundesland.Unknown Then
+                    If Properties.FFH_Bundesland <> 0 Then
                         If strIDs.Length > 0 Then strIDs.Append(" AND ")
-                        Dim strBL As String = _App.NetObjects.Functions.GetFFHBundeslandCode(Properties.FFH_Bundesland)
+                        Dim strBL As String = GetFFHBundeslandCode(Properties.FFH_Bundesland)
                         strIDs.Append("tblFFHLRTBewertung.GUID_Ort IN (SELECT GUID_Ort FROM tblGeometrie WHERE ID_Ort_FFH_BfN LIKE '%-" & strBL & "-%' OR GUID_Parent IN (SELECT GUID_Ort FROM tblGeometrie WHERE ID_Ort_FFH_BfN LIKE '%-" & strBL & "-%'))")
                     End If
 
@@ -1034,7 +1034,7 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
 
                                 ' Export MasterData tblKorrekturelemente
                                 If Properties.ExportKorrekturElemente Then
-                                    ExportTableEx(clsTables.eTables.tblKorrektur_Elemente, strIDs.ToString, , , 2)
+                                    ExportTableEx(clsTables.eTables.tblKorrekturElemente, strIDs.ToString, , , 2)
                                     If _HasWorkError Then
                                         Exit For
                                     End If
@@ -1126,7 +1126,7 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
                             ' Export MasterData tblKorrekturelemente
                             If Properties.ExportKorrekturElemente Then
                                 If blnOK Then
-                                    ExportTableEx(clsTables.eTables.tblKorrektur_Elemente, "SELECT GUID_Ort FROM tblGeometrie", , True, 2)
+                                    ExportTableEx(clsTables.eTables.tblKorrekturElemente, "SELECT GUID_Ort FROM tblGeometrie", , True, 2)
                                     If _HasWorkError Then
                                         blnOK = False
                                     End If
@@ -1197,7 +1197,7 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
                             ' Export MasterData tblKorrekturelemente
                             If Properties.ExportKorrekturElemente Then
                                 If blnOK Then
-                                    ExportTableEx(clsTables.eTables.tblKorrektur_Elemente, "SELECT GUID_Ort FROM tblGeometrie WHERE Flag_Deleted=0", , True, 2)
+                                    ExportTableEx(clsTables.eTables.tblKorrekturElemente, "SELECT GUID_Ort FROM tblGeometrie WHERE Flag_Deleted=0", , True, 2)
                                     If _HasWorkError Then
                                         blnOK = False
                                     End If
@@ -1835,7 +1835,9 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
                     ' Join with tblArt
                     ' ####################################
 
-                    If _IDs_Art Is Nothing Then
+                    ' With the reference lists the whole species list follows in DoExport; the used
+                    ' species alone would then stand twice in the file.
+                    If _IDs_Art Is Nothing OrElse Properties.ExportReferences Then
                         ' No species collected means nothing to export, and returning True lets
                         ' the export go on.
                         Return True
@@ -1895,37 +1897,37 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
                                 End If
 
                                 ' Export tblArtenAnmerkung
-                                ExportTableEx(clsTables.eTables.tblArtenAnmerkung, strIDs.ToString)
+                                ExportTableEx(clsTables.eTables.tblArtenMemos, strIDs.ToString)
                                 If _HasWorkError Then
                                     Exit For
                                 End If
 
                                 ' Export tblArtenTVV
-                                ExportTableEx(clsTables.eTables.tblArtenTVV, strIDs.ToString)
+                                ExportTableEx(clsTables.eTables.tblArtenDetails, strIDs.ToString)
                                 If _HasWorkError Then
                                     Exit For
                                 End If
 
                                 ' Export tblArtenAnmerkungTVV
-                                ExportTableEx(clsTables.eTables.tblArtenAnmerkungTVV, strIDs.ToString)
+                                ExportTableEx(clsTables.eTables.tblArtenMemosBundesland, strIDs.ToString)
                                 If _HasWorkError Then
                                     Exit For
                                 End If
 
                                 ' Export tblArtenRegionenGefaehrdung
-                                ExportTableEx(clsTables.eTables.tblArtenRegionenGefaehrdung, strIDs.ToString)
+                                ExportTableEx(clsTables.eTables.tblArtenRegionMapping, strIDs.ToString)
                                 If _HasWorkError Then
                                     Exit For
                                 End If
 
                                 ' Export tblArtenRoteListeStatus
-                                ExportTableEx(clsTables.eTables.tblArtenRoteListeStatus, strIDs.ToString)
+                                ExportTableEx(clsTables.eTables.tblArtenPhaenogramm, strIDs.ToString)
                                 If _HasWorkError Then
                                     Exit For
                                 End If
 
                                 ' Export tblArtenSchutz
-                                ExportTableEx(clsTables.eTables.tblArtenSchutz, strIDs.ToString)
+                                ExportTableEx(clsTables.eTables.tblArtengruppenMapping, strIDs.ToString)
                                 If _HasWorkError Then
                                     Exit For
                                 End If

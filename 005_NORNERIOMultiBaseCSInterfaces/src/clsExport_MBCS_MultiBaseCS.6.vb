@@ -14,7 +14,7 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
     'fehlerhandling
 
     Private Sub AddZentralen(ByRef GUIDs As clsGUIDCollection)
-        Dim oDataSet = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT GUID_Beobachter AS GUID_Beobachter FROM tblBeobachter WHERE ID_Personentyp IN (" & enumPersonTyp.ZENTRALE & ")", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
+        Dim oDataSet = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT GUID_Beobachter AS GUID_Beobachter FROM tblBeobachter WHERE ID_Personentyp IN (" & CInt(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.ePersonentyp.BirdBase_Zentrale) & ")", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
         ' The alias in the query must match the column name passed to AddDataTable.
         GUIDs.AddDataTable(oDataSet.Tables(0), "GUID_Beobachter")
     End Sub
@@ -27,31 +27,31 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
 
         Select Case Table
 
-            Case clsTables.eTables.GEOMETRIE
+            Case clsTables.eTables.tblGeometrie
                 oDataSet = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT GUID_Ort AS GUID_Ort FROM tblGeometrie WHERE Flag_Deleted=1", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, False, 0)
                 GUIDs.AddDataTable(oDataSet.Tables(0), "GUID_Ort")
 
-            Case clsTables.eTables.REGION
+            Case clsTables.eTables.tblRegionen
                 oDataSet = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT GUID_Region AS GUID_Region FROM tblRegionen WHERE Flag_Deleted=1", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, False, 0)
                 GUIDs.AddDataTable(oDataSet.Tables(0), "GUID_Region")
 
-            Case clsTables.eTables.OBSERVER
+            Case clsTables.eTables.tblBeobachter
                 oDataSet = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT GUID_Beobachter AS GUID_Beobachter FROM tblBeobachter WHERE Flag_Deleted=1", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, False, 0)
                 GUIDs.AddDataTable(oDataSet.Tables(0), "GUID_Beobachter")
 
-            Case clsTables.eTables.Herkunft
+            Case clsTables.eTables.tblHerkunft
                 oDataSet = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT GUID_Herkunft AS GUID_Herkunft FROM tblHerkunft WHERE Flag_Deleted=1", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, False, 0)
                 GUIDs.AddDataTable(oDataSet.Tables(0), "GUID_Herkunft")
 
-            Case clsTables.eTables.SAMMLUNG
+            Case clsTables.eTables.tblSammlung
                 oDataSet = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT GUID_Sammlung AS GUID_Sammlung FROM tblSammlung WHERE Flag_Deleted=1", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, False, 0)
                 GUIDs.AddDataTable(oDataSet.Tables(0), "GUID_Sammlung")
 
-            Case clsTables.eTables.ATLAS
+            Case clsTables.eTables.tblAtlas
                 oDataSet = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT GUID_Atlas AS GUID_Atlas FROM tblAtlas WHERE Flag_Deleted=1", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, False, 0)
                 GUIDs.AddDataTable(oDataSet.Tables(0), "GUID_Atlas")
 
-            Case clsTables.eTables.LITERATUR
+            Case clsTables.eTables.tblLiteratur
                 oDataSet = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT GUID_Literatur AS GUID_Literatur FROM tblLiteratur WHERE Flag_Deleted=1", _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, False, 0)
                 GUIDs.AddDataTable(oDataSet.Tables(0), "GUID_Literatur")
 

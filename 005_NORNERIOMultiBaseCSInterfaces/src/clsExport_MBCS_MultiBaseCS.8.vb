@@ -103,7 +103,7 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
                             ' Behoerdenintern records and those with Verwendung 4 are removed, and
                             ' everything else is kept.
                             If Properties.IsExportBehoerdenintern Then
-                                If iID_Verwendung <> clsVerwendung_eVerwendung.Behoerdenintern Then
+                                If iID_Verwendung <> NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eVerwendung.NurBehoerdenintern Then
 
                                 Else
                                     '
@@ -115,7 +115,7 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
                                     oDataset.Tables(0).Rows.RemoveAt(z)
                                 End If
                             Else
-                                If iID_Verwendung = clsVerwendung_eVerwendung.Behoerdenintern OrElse iID_Verwendung = 4 Then
+                                If iID_Verwendung = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eVerwendung.NurBehoerdenintern OrElse iID_Verwendung = 4 Then
                                     '
                                     'Wenn zurzeit alle außer Behördeninterne exportiert werden sollen, dann müssen die o.g. Datensätze entfernt werden.
                                     'Zugleich sammeln, welche GUID_Daten nicht zu übernehmen sind.
@@ -181,10 +181,10 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
                         End If
                     Next
 
-                Case clsTables.eTables.tblObserver
+                Case clsTables.eTables.tblBeobachter
                     ' The LIGHT edition keeps Ort and eMail. All other editions clear those two
                     ' columns as well.
-                    If Application.Version.AppEdition = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eAppEdition.LIGHT Then
+                    If Application.Version.AppEdition = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eAppEdition.Exchange Then
                         For Each oRow As DataRow In oDataset.Tables(0).Rows
                             oRow("PLZ") = DBNull.Value
                             oRow("Strasse") = DBNull.Value
@@ -225,7 +225,7 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
 
                 Case eExportType.ONLINE
                     Select Case Table
-                        Case clsTables.eTables.tblDaten, clsTables.eTables.tblTrash, clsTables.eTables.tblDaten_ImportBuffer,
+                        Case clsTables.eTables.tblDaten, clsTables.eTables.tblTrash, clsTables.eTables.tblTempDaten,
                          clsTables.eTables.tblDatenAnzahl, clsTables.eTables.tblDetails, clsTables.eTables.tblFiles,
                          clsTables.eTables.tblDatenZusatz
                             'Zurzeit wird nur der Online-Speicher unterstützt.

@@ -49,7 +49,7 @@ Partial Friend Class clsExport_MBCS_MultiBaseCS
     ''' The ID source depends on ExportType; an unlisted type returns Nothing, which becomes 0
     ''' for an Integer.
     ''' </summary>
-    Private ReadOnly Property MaxID(ByVal TableName As String, ByVal IDFieldName As String) As Integer
+    Default Friend ReadOnly Property MaxID(ByVal TableName As String, ByVal IDFieldName As String) As Integer
         Get
             Select Case Me.ExportType
                 Case eExportType.MBCE

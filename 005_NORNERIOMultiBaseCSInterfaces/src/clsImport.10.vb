@@ -36,7 +36,7 @@ Partial Public Class clsImport
 			End If
 
 			Select Case Me.Type
-				Case clsEnums.eImportTypes.Ornitho, clsEnums.eImportTypes.FlorWin, clsEnums.eImportTypes.Shape_Orte, clsEnums.eImportTypes.Images, clsEnums.eImportTypes.WinArt, clsEnums.eImportTypes.Insectis, clsEnums.eImportTypes.REST_Naturgucker, clsEnums.eImportTypes.REST_Ornitho, clsEnums.eImportTypes.File_Beobachtungen, clsEnums.eImportTypes.REST_InSax, clsEnums.eImportTypes.Cloud, clsEnums.eImportTypes.REST_Werbeo, clsEnums.eImportTypes.FFH_Monitoring, clsEnums.eImportTypes.FFH_Monitoring_MDB, clsEnums.eImportTypes.REST_Artenfinder, clsEnums.eImportTypes.Biofliege, clsEnums.eImportTypes.DarwinCore
+				Case clsEnums.eImportTypes.REST_Ornitho, clsEnums.eImportTypes.XML_FlorWin, clsEnums.eImportTypes.Shape_Orte, clsEnums.eImportTypes.Images, clsEnums.eImportTypes.WinArt, clsEnums.eImportTypes.Insectis, clsEnums.eImportTypes.REST_Naturgucker, clsEnums.eImportTypes.REST_Ornitho, clsEnums.eImportTypes.FILE_Beobachtungen, clsEnums.eImportTypes.REST_InSax, clsEnums.eImportTypes.MBCS_Cloud, clsEnums.eImportTypes.REST_Werbeo, clsEnums.eImportTypes.XML_FFH_Monitoring, clsEnums.eImportTypes.FFH_Monitoring_MDB, clsEnums.eImportTypes.REST_Artenfinder, clsEnums.eImportTypes.Biofliege, clsEnums.eImportTypes.DarwinCore
 					' Every type in this list needs a signed-in user GUID. Types not listed,
 					' such as the Excel, Access and MultiBaseCS imports, pass this point
 					' without the check.
@@ -46,7 +46,7 @@ Partial Public Class clsImport
 					End If
 				' FloraMV repeats the user check because it has its own case. It also refuses
 				' any database other than SQL Server.
-				Case clsEnums.eImportTypes.FloraMV
+				Case clsEnums.eImportTypes.XML_FloraMV
 					If Application.User.GUID_User.Trim() = "" Then
 						Application.BusyEnd("Import")
 						Return clsEnums.eImportResult.Cancel
@@ -60,7 +60,7 @@ Partial Public Class clsImport
 			End Select
 
 			Select Case Me.Type
-				Case clsEnums.eImportTypes.MBRef_Referenzlistenupdate
+				Case clsEnums.eImportTypes.MBREF_Referenzlistenupdate
 					Select Case Application.Database.DBMS
 						Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer, NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
 							If Application.Optionen.UserManagementSettings.UseLogin Then
@@ -78,7 +78,7 @@ Partial Public Class clsImport
 
 				' Table imports skip the database size limit. MBRef_Referenzlistenupdate also
 				' skips it, because it has its own case above.
-				Case clsEnums.eImportTypes.Table
+				Case clsEnums.eImportTypes.Tables
 
 				Case Else
 					If Application.Version.IsLimitReached = True Then
@@ -89,9 +89,9 @@ Partial Public Class clsImport
 			End Select
 
 			Select Case Me.Type
-				Case clsEnums.eImportTypes.MBCS_MultiBaseCS_Database
+				Case clsEnums.eImportTypes.MBCS_File
 
-				Case clsEnums.eImportTypes.Table
+				Case clsEnums.eImportTypes.Tables
 
 				Case clsEnums.eImportTypes.DarwinCore
 					If Me.Properties_Import_DarwinCore.DataTable_Occurrence Is Nothing Then
@@ -108,7 +108,7 @@ Partial Public Class clsImport
 						Return clsEnums.eImportResult.Cancel
 					End If
 
-				Case clsEnums.eImportTypes.MBCS_MultiBaseCS
+				Case clsEnums.eImportTypes.MBCS_File
 					If Me._FileName.Trim() = "" Then
 						MessageBox.Show("Es wurde keine Importdatei angegeben.", Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 						Application.BusyEnd("Import")
@@ -242,7 +242,7 @@ Partial Public Class clsImport
 						Return clsEnums.eImportResult.Cancel
 					End If
 
-				Case clsEnums.eImportTypes.Cloud
+				Case clsEnums.eImportTypes.MBCS_Cloud
 					If Properties_Import_Cloud.Username.Trim() = "" Then
 						MessageBox.Show("Es wurde kein Benutzername angegeben.", Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 						Application.BusyEnd("Import")
@@ -309,7 +309,7 @@ Partial Public Class clsImport
 						Return clsEnums.eImportResult.Cancel
 					End If
 
-				Case clsEnums.eImportTypes.FFH_Monitoring
+				Case clsEnums.eImportTypes.XML_FFH_Monitoring
 					' Nothing and an empty array are tested separately so Length is never read
 					' on Nothing. The files themselves are not tested for existence here.
 					If Me._FileNames Is Nothing Then
@@ -459,7 +459,7 @@ Partial Public Class clsImport
 				' FailOnError/UseTransaction decision through its own UseTransaction property
 				' further down.
 				Select Case Me.Type
-					Case clsEnums.eImportTypes.MBRef_Referenzlistenupdate
+					Case clsEnums.eImportTypes.MBREF_Referenzlistenupdate
 
 					Case Else
 						Application.Database.BeginTransaction()
@@ -471,7 +471,7 @@ Partial Public Class clsImport
 			' Table skip the flag reset. When one of these runs, rows flagged by the previous
 			' import stay flagged.
 			Select Case Me.Type
-				Case clsEnums.eImportTypes.Ornitho, clsEnums.eImportTypes.FlorWin, clsEnums.eImportTypes.FloraMV, clsEnums.eImportTypes.Excel_Beobachtungen, clsEnums.eImportTypes.Excel_Fischartenkataster, clsEnums.eImportTypes.Excel_BatBase, clsEnums.eImportTypes.MBCS_MultiBaseCS, clsEnums.eImportTypes.MBCS_MultiBaseCS_Database, clsEnums.eImportTypes.Images, clsEnums.eImportTypes.Access_Beobachtungen, clsEnums.eImportTypes.WinArt, clsEnums.eImportTypes.Insectis, clsEnums.eImportTypes.MBCS_ORM, clsEnums.eImportTypes.REST_Naturgucker, clsEnums.eImportTypes.REST_Ornitho, clsEnums.eImportTypes.File_Beobachtungen, clsEnums.eImportTypes.REST_InSax, clsEnums.eImportTypes.Cloud, clsEnums.eImportTypes.REST_Werbeo, clsEnums.eImportTypes.REST_Artenfinder, clsEnums.eImportTypes.Biofliege, clsEnums.eImportTypes.DarwinCore
+				Case clsEnums.eImportTypes.REST_Ornitho, clsEnums.eImportTypes.XML_FlorWin, clsEnums.eImportTypes.XML_FloraMV, clsEnums.eImportTypes.Excel_Beobachtungen, clsEnums.eImportTypes.FischartenKataster, clsEnums.eImportTypes.Excel_BatBase, clsEnums.eImportTypes.MBCS_File, clsEnums.eImportTypes.MBCS_File, clsEnums.eImportTypes.Images, clsEnums.eImportTypes.MDB_Beobachtungen, clsEnums.eImportTypes.WinArt, clsEnums.eImportTypes.Insectis, clsEnums.eImportTypes.MBCS_ORM, clsEnums.eImportTypes.REST_Naturgucker, clsEnums.eImportTypes.REST_Ornitho, clsEnums.eImportTypes.FILE_Beobachtungen, clsEnums.eImportTypes.REST_InSax, clsEnums.eImportTypes.MBCS_Cloud, clsEnums.eImportTypes.REST_Werbeo, clsEnums.eImportTypes.REST_Artenfinder, clsEnums.eImportTypes.Biofliege, clsEnums.eImportTypes.DarwinCore
 					Select Case Application.Database.DBMS
 						Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer, NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
 							' The progress window is shown only on server databases. Elsewhere
@@ -583,13 +583,13 @@ Partial Public Class clsImport
 				Case clsEnums.eImportTypes.Excel_Orte
 					Application.AddLog(LogAction, "Import gestartet: Excel-Datei (Orte und Gebiete)", "Importdatei: " & Me._FileName, -1, -1)
 
-				Case clsEnums.eImportTypes.Excel_Fischartenkataster
+				Case clsEnums.eImportTypes.FischartenKataster
 					Application.AddLog(LogAction, "Import gestartet: Fischartenkataster", "Importdatei: " & Me._FileName, -1, -1)
 
-				Case clsEnums.eImportTypes.MBCS_MultiBaseCS
+				Case clsEnums.eImportTypes.MBCS_File
 					Application.AddLog(LogAction, "Import gestartet: MultiBaseCS-Datei", "Importdatei: " & Me._FileName, -1, -1)
 
-				Case clsEnums.eImportTypes.MBCS_MultiBaseCS_Database
+				Case clsEnums.eImportTypes.MBCS_File
 					Application.AddLog(LogAction, "Import gestartet: MultiBaseCS-Online-Speicher", "Speicher-ID: " & Properties_Import_MBCS_MultiBaseCS.MBCSStorage_ID_Storage, -1, -1)
 
 				Case clsEnums.eImportTypes.MBCS_ORM
@@ -605,16 +605,16 @@ Partial Public Class clsImport
 						Application.AddLog(LogAction, "Import gestartet: Shape-Datei (Orte und Gebiete)", "Importdatei: " & Me._FileName, -1, -1)
 					End If
 
-				Case clsEnums.eImportTypes.FloraMV
+				Case clsEnums.eImportTypes.XML_FloraMV
 					Application.AddLog(LogAction, "Import gestartet: XML-Datei (FloraMV)", "Importdatei: " & Me._FileName, -1, -1)
 
-				Case clsEnums.eImportTypes.FlorWin
+				Case clsEnums.eImportTypes.XML_FlorWin
 					Application.AddLog(LogAction, "Import gestartet: XML-Datei (FlorWIN)", "Importdatei: " & Me._FileName, -1, -1)
 
-				Case clsEnums.eImportTypes.Ornitho
+				Case clsEnums.eImportTypes.REST_Ornitho
 					Application.AddLog(LogAction, "Import gestartet: XML-Datei (Ornitho.de)", "Importdatei: " & Me._FileName, -1, -1)
 
-				Case clsEnums.eImportTypes.FFH_Monitoring
+				Case clsEnums.eImportTypes.XML_FFH_Monitoring
 					' With one file its name is logged, with more only the count. Length is at
 					' least 1 here because the input check refused Nothing and empty arrays.
 					If Me._FileNames.Length = 1 Then
@@ -629,10 +629,10 @@ Partial Public Class clsImport
 				Case clsEnums.eImportTypes.Images
 					Application.AddLog(LogAction, "Import gestartet: Bilddateien", "Anzahl Bilddateien: " & Me.Properties_Import_Images.Files.Count, -1, -1)
 
-				Case clsEnums.eImportTypes.Access_Beobachtungen
+				Case clsEnums.eImportTypes.MDB_Beobachtungen
 					Application.AddLog(LogAction, "Import gestartet: Access-Datenbank", "Importdatei: " & Me._FileName, -1, -1)
 
-				Case clsEnums.eImportTypes.MBRef_Referenzlistenupdate
+				Case clsEnums.eImportTypes.MBREF_Referenzlistenupdate
 					Application.AddLog(LogAction, "Import gestartet: Referenzlistenupdate", "Importdatei: " & Me._FileName, -1, -1)
 
 				Case clsEnums.eImportTypes.WinArt
@@ -657,7 +657,7 @@ Partial Public Class clsImport
 				Case clsEnums.eImportTypes.REST_Ornitho
 					Application.AddLog(LogAction, "Import gestartet: Webservice (ornitho.de)", "", -1, -1)
 
-				Case clsEnums.eImportTypes.Cloud
+				Case clsEnums.eImportTypes.MBCS_Cloud
 					Application.AddLog(LogAction, "Import gestartet: Webservice (cloud.multibasecs.de)", "", -1, -1)
 
 				Case clsEnums.eImportTypes.Insectis
@@ -670,14 +670,14 @@ Partial Public Class clsImport
 							Application.AddLog(LogAction, "Import gestartet: Mykis Austauschformat", "Importdatei: " & Me._FileName, -1, -1)
 					End Select
 
-				Case clsEnums.eImportTypes.File_Beobachtungen
+				Case clsEnums.eImportTypes.FILE_Beobachtungen
 					If Me.Properties_Import_File_Beobachtungen.TableName.Trim() = "" Then
 						Application.AddLog(LogAction, "Import gestartet: Datei", "Importdatei: " & Me._FileName, -1, -1)
 					Else
 						Application.AddLog(LogAction, "Import gestartet: Datei", "Importdatei: " & Me._FileName & ", Tabelle: " & Me.Properties_Import_File_Beobachtungen.TableName, -1, -1)
 					End If
 
-				Case clsEnums.eImportTypes.Table
+				Case clsEnums.eImportTypes.Tables
 					' Only the Korrekturliste table type gets a start entry.
 					Select Case Properties_Import_Table.Table_Type
 						Case clsEnums.eInterfaceTableType.Table_Korrekturliste
@@ -695,7 +695,7 @@ Partial Public Class clsImport
 
 			' These four types create no import record, so their importers get no GUID_Import.
 			Select Case Me.Type
-				Case clsEnums.eImportTypes.MBFiles, clsEnums.eImportTypes.Images, clsEnums.eImportTypes.MBRef_Referenzlistenupdate, clsEnums.eImportTypes.Table
+				Case clsEnums.eImportTypes.MBFiles, clsEnums.eImportTypes.Images, clsEnums.eImportTypes.MBREF_Referenzlistenupdate, clsEnums.eImportTypes.Tables
 					blnCreateImportDataset = False
 			End Select
 
@@ -713,7 +713,7 @@ Partial Public Class clsImport
 				End With
 
 				Select Case Me.Type
-					Case clsEnums.eImportTypes.MBCS_MultiBaseCS_Database
+					Case clsEnums.eImportTypes.MBCS_File
 						If Properties_Import_MBCS_MultiBaseCS.MBCSStorage_Bemerkung.Trim() <> "" Then
 							_Import.FileName = Properties_Import_MBCS_MultiBaseCS.MBCSStorage_ID_Storage & ", " & Properties_Import_MBCS_MultiBaseCS.MBCSStorage_Bemerkung.Trim()
 						Else
@@ -734,7 +734,7 @@ Partial Public Class clsImport
 					Case clsEnums.eImportTypes.REST_Artenfinder
 						_Import.FileName = sbLogAction.ToString()
 
-					Case clsEnums.eImportTypes.FFH_Monitoring
+					Case clsEnums.eImportTypes.XML_FFH_Monitoring
 						If Me._FileNames.Length = 1 Then
 							If IO.File.Exists(Me._FileNames(0)) = True Then
 								_Import.FileName = Me._FileNames(0)
@@ -750,7 +750,7 @@ Partial Public Class clsImport
 							End If
 						End If
 
-					Case clsEnums.eImportTypes.File_Beobachtungen
+					Case clsEnums.eImportTypes.FILE_Beobachtungen
 						If IO.File.Exists(Me._FileName) = True Then
 							If Me.Properties_Import_File_Beobachtungen.TableName.Trim() <> "" Then
 								strNewFilename = Me._FileName & " (" & Me.Properties_Import_File_Beobachtungen.TableName & ")"
@@ -808,7 +808,7 @@ Partial Public Class clsImport
 			Select Case Me.Type
 				' The table importer receives only its properties and ShowProgress, with no
 				' user and no import record.
-				Case clsEnums.eImportTypes.Table
+				Case clsEnums.eImportTypes.Tables
 					Me._Import_Table = New clsImport_Table(Application)
 					With Me._Import_Table
 						.Properties = Me.Properties_Import_Table
@@ -849,7 +849,7 @@ Partial Public Class clsImport
 						objResult = .StartImport()
 					End With
 
-				Case clsEnums.eImportTypes.File_Beobachtungen
+				Case clsEnums.eImportTypes.FILE_Beobachtungen
 					Me._Import_File_Beobachtungen = New clsImport_File_Beobachtungen(Application)
 					With Me._Import_File_Beobachtungen
 						.Properties = Me.Properties_Import_File_Beobachtungen
@@ -879,7 +879,7 @@ Partial Public Class clsImport
 						objResult = .StartImport()
 					End With
 
-				Case clsEnums.eImportTypes.FFH_Monitoring
+				Case clsEnums.eImportTypes.XML_FFH_Monitoring
 					Me._Import_FFH_Monitoring = New clsImport_FFH_Monitoring(Application)
 					With Me._Import_FFH_Monitoring
 						.FileNames = Me._FileNames
@@ -894,7 +894,7 @@ Partial Public Class clsImport
 						objResult = .StartImport()
 					End With
 
-				Case clsEnums.eImportTypes.FlorWin
+				Case clsEnums.eImportTypes.XML_FlorWin
 					Me._Import_FlorWin = New clsImport_FlorWin(Application)
 					With Me._Import_FlorWin
 						.FileName = Me._FileName
@@ -937,7 +937,7 @@ Partial Public Class clsImport
 						objResult = .StartImport()
 					End With
 
-				Case clsEnums.eImportTypes.FloraMV
+				Case clsEnums.eImportTypes.XML_FloraMV
 					Me._Import_FloraMV = New clsImport_FloraMV(Application)
 					With Me._Import_FloraMV
 						.FileName = Me._FileName
@@ -952,7 +952,7 @@ Partial Public Class clsImport
 						objResult = .StartImport()
 					End With
 
-				Case clsEnums.eImportTypes.Excel_Beobachtungen, clsEnums.eImportTypes.Access_Beobachtungen
+				Case clsEnums.eImportTypes.Excel_Beobachtungen, clsEnums.eImportTypes.MDB_Beobachtungen
 					Me._Import_Excel_Beobachtungen = New clsImport_Excel_Beobachtungen(Application)
 					With Me._Import_Excel_Beobachtungen
 						' Excel and Access share one importer. ImportMode tells it which
@@ -961,7 +961,7 @@ Partial Public Class clsImport
 						Select Case Me.Type
 							Case clsEnums.eImportTypes.Excel_Beobachtungen
 								Properties_Import_Excel_Beobachtungen.ImportMode = clsImport_Excel_Beobachtungen_Properties.eImportMode.Excel
-							Case clsEnums.eImportTypes.Access_Beobachtungen
+							Case clsEnums.eImportTypes.MDB_Beobachtungen
 								Properties_Import_Excel_Beobachtungen.ImportMode = clsImport_Excel_Beobachtungen_Properties.eImportMode.MDB
 						End Select
 
@@ -994,7 +994,7 @@ Partial Public Class clsImport
 						objResult = .StartImport()
 					End With
 
-				Case clsEnums.eImportTypes.Excel_Fischartenkataster
+				Case clsEnums.eImportTypes.FischartenKataster
 					Me._Import_FischartenKataster = New clsImport_FischartenKataster(Application)
 					With Me._Import_FischartenKataster
 						.GUID_User = Application.User.GUID_User
@@ -1027,7 +1027,7 @@ Partial Public Class clsImport
 						objResult = .StartImport()
 					End With
 
-				Case clsEnums.eImportTypes.MBCS_MultiBaseCS, clsEnums.eImportTypes.MBCS_MultiBaseCS_Database, clsEnums.eImportTypes.MBCS_ORM
+				Case clsEnums.eImportTypes.MBCS_File, clsEnums.eImportTypes.MBCS_File, clsEnums.eImportTypes.MBCS_ORM
 					Me._Import_MBCS_MultiBaseCS = New clsImport_MBCS_MultiBaseCS(Application)
 					With Me._Import_MBCS_MultiBaseCS
 						.FileName = Me._FileName
@@ -1058,7 +1058,7 @@ Partial Public Class clsImport
 						objResult = .StartImport()
 					End With
 
-				Case clsEnums.eImportTypes.MBRef_Referenzlistenupdate
+				Case clsEnums.eImportTypes.MBREF_Referenzlistenupdate
 					Me._Import_MBRef = New clsImport_MBRef_Referenzlistenupdate(Application)
 					With Me._Import_MBRef
 						' Same condition that opens the transaction for every other type,
@@ -1165,7 +1165,7 @@ Partial Public Class clsImport
 						objResult = .StartImport()
 					End With
 
-				Case clsEnums.eImportTypes.Cloud
+				Case clsEnums.eImportTypes.MBCS_Cloud
 					Me._Import_Cloud = New clsImport_Cloud(Application)
 					With Me._Import_Cloud
 						.GUID_User = Application.User.GUID_User
@@ -1201,7 +1201,7 @@ Partial Public Class clsImport
 						objResult = .StartImport()
 					End With
 
-				Case clsEnums.eImportTypes.Ornitho
+				Case clsEnums.eImportTypes.REST_Ornitho
 					Me._Import_REST_Ornitho = New clsImport_REST_Ornitho(Application)
 					With Me._Import_REST_Ornitho
 						.Modus = clsEnums.eImport_Ornitho_Modus.File

@@ -32,7 +32,7 @@ Partial Public Class clsImport
     Private WithEvents _Import_REST_Artenfinder As clsImport_REST_Artenfinder
     Private WithEvents _Import_Biofliege As clsImport_Biofliege
     Private WithEvents _Import_DarwinCore As clsImport_DarwinCore
-    Private WithEvents _Assi_ImportMBCS As Assistents.frmAssiImportMBCS
+    Private WithEvents _Assi_ImportMBCS As Assistents.DevEx.frmAssiImportMBCS
 #End Region
 
 #End Region

@@ -53,7 +53,7 @@ Partial Public Class clsImport
 
             Select Case Type
 
-                Case eImportTypes.MBCS_MultiBaseCS, eImportTypes.MBCS_MultiBaseCS_Online
+                Case eImportTypes.MBCS_File, eImportTypes.MBCS_Online
                     ' The extension is trimmed and lower-cased, so ".MBCX" also matches.
                     Select Case System.IO.Path.GetExtension(_FileName).Trim.ToLower
                         Case ".mbcx"
@@ -186,25 +186,25 @@ Partial Public Class clsImport
                     Case eImportTypes.FischartenKataster
                         Application.AddLog(LogAction, _Action & ": " & "Fischartenkataster" & _Zeit_Text, "Importdatei: " & _FileName & ", " & NumWorkDone & " verarbeitet", -1, -1)
 
-                    Case eImportTypes.MBCS_MultiBaseCS
+                    Case eImportTypes.MBCS_File
                         ' MultiBaseCS imports pass the inserted and updated observation counts
                         ' as the last two arguments. All other types pass -1 for both and put
                         ' NumWorkDone into the text.
                         Application.AddLog(LogAction, _Action & ": " & "MultiBaseCS-Datei" & _Zeit_Text, "Importdatei: " & _FileName, _Import_MBCS_MultiBaseCS.Counter_Inserted(eTables.Observation), _Import_MBCS_MultiBaseCS.Counter_Updated(eTables.Observation))
 
-                    Case eImportTypes.MBCS_MultiBaseCS_Online
+                    Case eImportTypes.MBCS_Online
                         Application.AddLog(LogAction, _Action & ": " & "MultiBaseCS-Datenbank" & _Zeit_Text, "Importdatei: " & _FileName, _Import_MBCS_MultiBaseCS.Counter_Inserted(eTables.Observation), _Import_MBCS_MultiBaseCS.Counter_Updated(eTables.Observation))
 
-                    Case eImportTypes.MBCS_MultiBaseCS_Online_Storage
+                    Case eImportTypes.MBCS_Online
                         Application.AddLog(LogAction, _Action & ": " & "MultiBaseCS-Online-Speicher" & _Zeit_Text, "Speicher-ID: " & Properties_Import_MBCS_MultiBaseCS.MBCSStorage_ID_Storage, _Import_MBCS_MultiBaseCS.Counter_Inserted(eTables.Observation), _Import_MBCS_MultiBaseCS.Counter_Updated(eTables.Observation))
 
-                    Case eImportTypes.Bilder
+                    Case eImportTypes.Images
                         Application.AddLog(LogAction, _Action & ": " & "Bilder und Dokumente" & _Zeit_Text, "Importdatei: " & _FileName & ", " & NumWorkDone & " verarbeitet", -1, -1)
 
                     Case eImportTypes.Shape_Orte
                         Application.AddLog(LogAction, _Action & ": " & "Shape-Datei (Orte und Gebiete)" & _Zeit_Text, "Importdatei: " & _FileName & ", " & NumWorkDone & " verarbeitet", -1, -1)
 
-                    Case eImportTypes.Access_FFH_Monitoring
+                    Case eImportTypes.FFH_Monitoring_MDB
                         Application.AddLog(LogAction, _Action & ": " & "Access-Datenbank (FFH-Monitoring)" & _Zeit_Text, "Importdatei: " & _FileName & ", " & NumWorkDone & " verarbeitet", -1, -1)
 
                     Case eImportTypes.XML_FFH_Monitoring
@@ -219,30 +219,30 @@ Partial Public Class clsImport
                     Case eImportTypes.XML_Ornitho
                         Application.AddLog(LogAction, _Action & ": " & "XML-Datei (Ornitho.de)" & _Zeit_Text, "Importdatei: " & _FileName & ", " & NumWorkDone & " verarbeitet", -1, -1)
 
-                    Case eImportTypes.Bilddateien
+                    Case eImportTypes.Images
                         Application.AddLog(LogAction, _Action & ": " & "Bilddateien" & _Zeit_Text, "Anzahl Bilddateien: " & Properties_Import_Images.Files.Count & ", " & NumWorkDone & " verarbeitet", -1, -1)
 
-                    Case eImportTypes.Access_MultiBase
+                    Case eImportTypes.MDB_Beobachtungen
                         Application.AddLog(LogAction, _Action & ": " & "Access-Datenbank" & _Zeit_Text, "Importdatei: " & _FileName & ", " & NumWorkDone & " verarbeitet", -1, -1)
 
-                    Case eImportTypes.MBCS_MultiBaseCS_Update_Reflists
+                    Case eImportTypes.MBREF_Referenzlistenupdate
                         Application.AddLog(LogAction, _Action & ": " & "Referenzlistenupdate" & _Zeit_Text, "Importdatei: " & _FileName & ", " & NumWorkDone & " verarbeitet", -1, -1)
 
                     Case eImportTypes.WinArt
                         Application.AddLog(LogAction, _Action & ": " & "WinArt-Datenbank" & _Zeit_Text, "Importdateien: " & Properties_Import_WinArt.Files.Count & ", " & NumWorkDone & " verarbeitet", -1, -1)
 
-                    Case eImportTypes.WebService_CloudMultiBaseCS
+                    Case eImportTypes.MBCS_Cloud
                         ' For the cloud import, inserted and updated observations are added
                         ' together into one processed count.
                         Application.AddLog(LogAction, _Action & ": " & "Webservice (cloud.example)" & _Zeit_Text, _Import_Cloud.Counter_Inserted(eTables.Observation) + _Import_Cloud.Counter_Updated(eTables.Observation) & " verarbeitet", -1, -1)
 
-                    Case eImportTypes.WebService_Naturgucker
+                    Case eImportTypes.REST_Naturgucker
                         Application.AddLog(LogAction, _Action & ": " & "Webservice (naturgucker.de)" & _Zeit_Text, NumWorkDone & " verarbeitet", -1, -1)
 
-                    Case eImportTypes.Webservice_Artenfinder
+                    Case eImportTypes.REST_Artenfinder
                         Application.AddLog(LogAction, _Action & ": " & "Webservice (artenfinder.net)" & _Zeit_Text, NumWorkDone & " verarbeitet", -1, -1)
 
-                    Case eImportTypes.Webservice_Werbeo
+                    Case eImportTypes.REST_Werbeo
                         ' The survey name is added only when it is non-blank after trimming.
                         If Properties_Import_Werbeo.SurveyName.Trim <> "" Then
                             Application.AddLog(LogAction, _Action & ": " & "Webservice (Werbeo, Portal: " & Properties_Import_Werbeo.PortalName & ", Survey: " & Properties_Import_Werbeo.SurveyName & ")" & _Zeit_Text, NumWorkDone & " verarbeitet", -1, -1)
@@ -250,10 +250,10 @@ Partial Public Class clsImport
                             Application.AddLog(LogAction, _Action & ": " & "Webservice (Werbeo, Portal: " & Properties_Import_Werbeo.PortalName & ")" & _Zeit_Text, NumWorkDone & " verarbeitet", -1, -1)
                         End If
 
-                    Case eImportTypes.Webservice_InSAX_Portal
+                    Case eImportTypes.REST_InSax
                         Application.AddLog(LogAction, _Action & ": " & "Webservice (Insekten-Portale, Portal: " & Properties_Import_InSax.PortalName & ")" & _Zeit_Text, NumWorkDone & " verarbeitet", -1, -1)
 
-                    Case eImportTypes.Webservice_Ornitho
+                    Case eImportTypes.REST_Ornitho
                         Application.AddLog(LogAction, _Action & ": " & "Webservice (ornitho.de)" & _Zeit_Text, NumWorkDone & " verarbeitet", -1, -1)
 
                     Case eImportTypes.Insectis
@@ -266,7 +266,7 @@ Partial Public Class clsImport
                                 Application.AddLog(LogAction, _Action & ": " & "MykIS-Austauschformat" & _Zeit_Text, "Importdatei: " & _FileName & ", " & NumWorkDone & " verarbeitet", -1, -1)
                         End Select
 
-                    Case eImportTypes.Table
+                    Case eImportTypes.Tables
                         ' Only Korrekturliste tables are logged; other table types write no
                         ' entry.
                         Select Case Properties_Import_Table.Table_Type
@@ -274,7 +274,7 @@ Partial Public Class clsImport
                                 Application.AddLog(LogAction, _Action & ": " & "Korrekturliste" & _Zeit_Text, "Speicher-ID: " & Properties_Import_Table.Storage_ID_Storage & ", " & NumWorkDone & " verarbeitet", -1, -1)
                         End Select
 
-                    Case eImportTypes.File_Beobachtungen
+                    Case eImportTypes.FILE_Beobachtungen
                         If Properties_Import_File_Beobachtungen.TableName.Trim = "" Then
                             Application.AddLog(LogAction, _Action & ": " & "Datei", "Importdatei: " & _FileName & ", " & NumWorkDone & " verarbeitet", -1, -1)
                         Else
@@ -287,7 +287,7 @@ Partial Public Class clsImport
 
             Select Case Type
 
-                Case eImportTypes.MBCS_MultiBaseCS_Online_Storage
+                Case eImportTypes.MBCS_Online
                     ' ImportComplete is called only after a completed online-storage import,
                     ' and only after its log entry has been written.
                     If _Import_Done = True Then _Import_MBCS_MultiBaseCS.ImportComplete()
@@ -298,7 +298,7 @@ Partial Public Class clsImport
             Select Case Type
                 ' The project list is refreshed for these types whether the import was
                 ' committed or rolled back.
-                Case eImportTypes.XML_Ornitho, eImportTypes.XML_FlorWin, eImportTypes.XML_FloraMV, eImportTypes.Excel_Beobachtungen, eImportTypes.MBCS_MultiBaseCS, eImportTypes.MBCS_MultiBaseCS_Online_Storage, eImportTypes.Access_MultiBase, eImportTypes.WinArt, eImportTypes.Insectis, eImportTypes.MBCS_MultiBaseCS_Online, eImportTypes.File_Beobachtungen, eImportTypes.WebService_CloudMultiBaseCS
+                Case eImportTypes.XML_Ornitho, eImportTypes.XML_FlorWin, eImportTypes.XML_FloraMV, eImportTypes.Excel_Beobachtungen, eImportTypes.MBCS_File, eImportTypes.MBCS_Online, eImportTypes.MDB_Beobachtungen, eImportTypes.WinArt, eImportTypes.Insectis, eImportTypes.MBCS_Online, eImportTypes.FILE_Beobachtungen, eImportTypes.MBCS_Cloud
                     Application.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Projekte)
             End Select
 

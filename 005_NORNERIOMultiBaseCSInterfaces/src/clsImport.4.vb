@@ -2,34 +2,6 @@ Partial Public Class clsImport
 
 #Region " Instanzierungs-Optionen "
 
-	Private _SkipDataMaintenance As Boolean
-
-	Public Property SkipDataMaintenance As Boolean
-		Get
-			Return _SkipDataMaintenance
-		End Get
-		Set(value As Boolean)
-			_SkipDataMaintenance = value
-		End Set
-	End Property
-
-	''' <summary>
-	''' Ladebalken anzeigen, wenn mglich ?
-	''' </summary>
-	Private _ShowProgress As Boolean
-
-	''' <summary>
-	''' Showing a progressbar, if possible
-	''' </summary>
-	Public Property ShowProgress As Boolean
-		Get
-			Return _ShowProgress
-		End Get
-		Set(value As Boolean)
-			_ShowProgress = value
-		End Set
-	End Property
-
 	''' <summary>
 	''' Application
 	''' </summary>
@@ -47,40 +19,6 @@ Partial Public Class clsImport
 		End Set
 	End Property
 
-	''' <summary>
-	''' Window-Handle der Oberfläche
-	''' </summary>
-	Private _hWndOwner As Int32
-	''' <summary>
-	''' Window-Handle der Oberfläche
-	''' </summary>
-	Public Property hWndOwner As Integer
-		Get
-			Return _hWndOwner
-		End Get
-		Set(value As Integer)
-			_hWndOwner = value
-		End Set
-	End Property
-
-
-	''' <summary>
-	''' Parameter: Transaktion zurückrollen
-	''' </summary>
-	Private _RollBackTransaction As Boolean
-
-	''' <summary>
-	''' Parameter: Transaktion zurückrollen
-	''' </summary>
-	Public Property RollBackTransaction As Boolean
-		Get
-			Return _RollBackTransaction
-		End Get
-		Set(value As Boolean)
-			_RollBackTransaction = value
-		End Set
-	End Property
-
 	''' <summary>Importtyp</summary>
 	Private _Type As BaseClasses.clsEnums.eImportTypes
 
@@ -91,312 +29,6 @@ Partial Public Class clsImport
 		End Get
 		Set(value As BaseClasses.clsEnums.eImportTypes)
 			_Type = value
-		End Set
-	End Property
-
-	''' <summary>Überschreiben von Datensätzen erlaubt ?</summary>
-	Private _OverwriteData As Boolean
-
-	''' <summary>Überschreiben von Datensätzen erlaubt ?</summary>
-	Public Property OverwriteData As Boolean
-		Get
-			Return _OverwriteData
-		End Get
-		Set(value As Boolean)
-			_OverwriteData = value
-		End Set
-	End Property
-
-	''' <summary>
-	''' Fehlerfall: Detaillierte Fehlermeldungen anzeigen ?
-	''' </summary>
-	Private _ShowImportErrors As Boolean
-
-	''' <summary>
-	''' Fehlerfall: Detaillierte Fehlermeldungen anzeigen ?
-	''' </summary>
-	Public Property ShowImportErrors As Boolean
-		Get
-			Return _ShowImportErrors
-		End Get
-		Set(value As Boolean)
-			_ShowImportErrors = value
-		End Set
-	End Property
-
-	''' <summary>
-	''' Import-Statistik anzeigen?
-	''' </summary>
-	Private _ShowImportStat As Boolean
-
-	''' <summary>
-	''' Import-Statistik anzeigen?
-	''' </summary>
-	Public Property ShowImportStat As Boolean
-		Get
-			Return _ShowImportStat
-		End Get
-		Set(value As Boolean)
-			_ShowImportStat = value
-		End Set
-	End Property
-
-	''' <summary>
-	''' Abschließend Import-Ergebnis anzeigen ?
-	''' </summary>
-	Private _ShowImportResultMsgBox As Boolean
-
-	''' <summary>
-	''' Abschließend Import-Ergebnis anzeigen ?
-	''' </summary>
-	Public Property ShowImportResultMsgBox As Boolean
-		Get
-			Return _ShowImportResultMsgBox
-		End Get
-		Set(value As Boolean)
-			_ShowImportResultMsgBox = value
-		End Set
-	End Property
-
-	''' <summary>
-	''' Rollback bei Fehler ?
-	''' </summary>
-	Private _FailOnError As Boolean
-
-	''' <summary>
-	''' Rollback bei Fehler ?
-	''' </summary>
-	Public Property FailOnError As Boolean
-		Get
-			Return _FailOnError
-		End Get
-		Set(value As Boolean)
-			_FailOnError = value
-		End Set
-	End Property
-
-	Private _Properties_Import_Cloud As clsImport_Cloud_Properties
-
-	Public Property Properties_Import_Cloud As clsImport_Cloud_Properties
-		Get
-			Return _Properties_Import_Cloud
-		End Get
-		Set(value As clsImport_Cloud_Properties)
-			_Properties_Import_Cloud = value
-		End Set
-	End Property
-
-	Private _Properties_Import_Werbeo As clsImport_REST_Werbeo_Properties
-	Public Property Properties_Import_Werbeo As clsImport_REST_Werbeo_Properties
-		Get
-			Return _Properties_Import_Werbeo
-		End Get
-		Set(value As clsImport_REST_Werbeo_Properties)
-			_Properties_Import_Werbeo = value
-		End Set
-	End Property
-
-	Private _Properties_Import_Naturgucker As clsImport_REST_Naturgucker_Properties
-	Public Property Properties_Import_Naturgucker As clsImport_REST_Naturgucker_Properties
-		Get
-			Return _Properties_Import_Naturgucker
-		End Get
-		Set(value As clsImport_REST_Naturgucker_Properties)
-			_Properties_Import_Naturgucker = value
-		End Set
-	End Property
-
-	Private _Properties_Import_Artenfinder As clsImport_REST_Artenfinder_Properties
-	Public Property Properties_Import_Artenfinder As clsImport_REST_Artenfinder_Properties
-		Get
-			Return _Properties_Import_Artenfinder
-		End Get
-		Set(value As clsImport_REST_Artenfinder_Properties)
-			_Properties_Import_Artenfinder = value
-		End Set
-	End Property
-
-	Private _Properties_Import_InSax As clsImport_REST_InSax_Properties
-	Public Property Properties_Import_InSax As clsImport_REST_InSax_Properties
-		Get
-			Return _Properties_Import_InSax
-		End Get
-		Set(value As clsImport_REST_InSax_Properties)
-			_Properties_Import_InSax = value
-		End Set
-	End Property
-
-	Private _Properties_Import_Ornitho As clsImport_REST_Ornitho_Properties
-
-	Public Property Properties_Import_Ornitho As clsImport_REST_Ornitho_Properties
-		Get
-			Return _Properties_Import_Ornitho
-		End Get
-		Set(value As clsImport_REST_Ornitho_Properties)
-			_Properties_Import_Ornitho = value
-		End Set
-	End Property
-
-	Private _Properties_Import_Insectis As clsImport_Insectis_Properties
-	Public Property Properties_Import_Insectis As clsImport_Insectis_Properties
-		Get
-			Return _Properties_Import_Insectis
-		End Get
-		Set(value As clsImport_Insectis_Properties)
-			_Properties_Import_Insectis = value
-		End Set
-	End Property
-
-	Private _Properties_Import_WinArt As clsImport_WinArt_Properties
-	Public Property Properties_Import_WinArt As clsImport_WinArt_Properties
-		Get
-			Return _Properties_Import_WinArt
-		End Get
-		Set(value As clsImport_WinArt_Properties)
-			_Properties_Import_WinArt = value
-		End Set
-	End Property
-
-	Private _Properties_Import_Images As clsImport_Images_Properties
-	Public Property Properties_Import_Images As clsImport_Images_Properties
-		Get
-			Return _Properties_Import_Images
-		End Get
-		Set(value As clsImport_Images_Properties)
-			_Properties_Import_Images = value
-		End Set
-	End Property
-
-	''' <summary>
-	''' Parameter: Import aus einer anderen MBCS-Datenbank
-	''' </summary>
-	Private _Properties_Import_MBCS_MultiBaseCS As clsImport_MBCS_MultiBaseCS_Properties
-
-	''' <summary>
-	''' Parameter: Import aus einer anderen MBCS-Datenbank
-	''' </summary>
-	Public Property Properties_Import_MBCS_MultiBaseCS As clsImport_MBCS_MultiBaseCS_Properties
-		Get
-			Return _Properties_Import_MBCS_MultiBaseCS
-		End Get
-		Set(value As clsImport_MBCS_MultiBaseCS_Properties)
-			_Properties_Import_MBCS_MultiBaseCS = value
-		End Set
-	End Property
-
-	Private _Properties_Import_Shape_Orte As clsImport_Shape_Orte_Properties
-
-	Public Property Properties_Import_Shape_Orte As clsImport_Shape_Orte_Properties
-		Get
-			Return _Properties_Import_Shape_Orte
-		End Get
-		Set(value As clsImport_Shape_Orte_Properties)
-			_Properties_Import_Shape_Orte = value
-		End Set
-	End Property
-
-	Private _Properties_Import_Excel_Orte As clsImport_Excel_Orte_Properties
-
-	Public Property Properties_Import_Excel_Orte As clsImport_Excel_Orte_Properties
-		Get
-			Return _Properties_Import_Excel_Orte
-		End Get
-		Set(value As clsImport_Excel_Orte_Properties)
-			_Properties_Import_Excel_Orte = value
-		End Set
-	End Property
-
-	Private _Properties_Import_Shape_Orte_Transponiert As clsImport_Shape_Orte_Transponiert_Properties
-
-	Public Property Properties_Import_Shape_Orte_Transponiert As clsImport_Shape_Orte_Transponiert_Properties
-		Get
-			Return _Properties_Import_Shape_Orte_Transponiert
-		End Get
-		Set(value As clsImport_Shape_Orte_Transponiert_Properties)
-			_Properties_Import_Shape_Orte_Transponiert = value
-		End Set
-	End Property
-
-	Private _Properties_Import_FischartenKataster As clsImport_FischartenKataster_Properties
-
-	Public Property Properties_Import_FischartenKataster As clsImport_FischartenKataster_Properties
-		Get
-			Return _Properties_Import_FischartenKataster
-		End Get
-		Set(value As clsImport_FischartenKataster_Properties)
-			_Properties_Import_FischartenKataster = value
-		End Set
-	End Property
-
-	Private _Properties_Import_Excel_BatBase As clsImport_Excel_BatBase_Properties
-
-	Public Property Properties_Import_Excel_BatBase As clsImport_Excel_BatBase_Properties
-		Get
-			Return _Properties_Import_Excel_BatBase
-		End Get
-		Set(value As clsImport_Excel_BatBase_Properties)
-			_Properties_Import_Excel_BatBase = value
-		End Set
-	End Property
-
-	Private _Properties_Import_Excel_Beobachtungen As clsImport_Excel_Beobachtungen_Properties
-
-	Public Property Properties_Import_Excel_Beobachtungen As clsImport_Excel_Beobachtungen_Properties
-		Get
-			Return _Properties_Import_Excel_Beobachtungen
-		End Get
-		Set(value As clsImport_Excel_Beobachtungen_Properties)
-			_Properties_Import_Excel_Beobachtungen = value
-		End Set
-	End Property
-
-	Private _Properties_Import_Table As clsImport_Table_Properties
-
-	Public Property Properties_Import_Table As clsImport_Table_Properties
-		Get
-			Return _Properties_Import_Table
-		End Get
-		Set(value As clsImport_Table_Properties)
-			_Properties_Import_Table = value
-		End Set
-	End Property
-
-	''' <summary>
-	''' Parameter: Import einer Datei
-	''' </summary>
-	Private _Properties_Import_File_Beobachtungen As clsImport_File_Beobachtungen_Properties
-
-	''' <summary>
-	''' Parameter: Import einer Datei
-	''' </summary>
-	Public Property Properties_Import_File_Beobachtungen As clsImport_File_Beobachtungen_Properties
-		Get
-			Return _Properties_Import_File_Beobachtungen
-		End Get
-		Set(value As clsImport_File_Beobachtungen_Properties)
-			_Properties_Import_File_Beobachtungen = value
-		End Set
-	End Property
-
-	Private _Properties_Import_Biofliege As clsImport_Biofliege_Properties
-
-	Public Property Properties_Import_Biofliege As clsImport_Biofliege_Properties
-		Get
-			Return _Properties_Import_Biofliege
-		End Get
-		Set(value As clsImport_Biofliege_Properties)
-			_Properties_Import_Biofliege = value
-		End Set
-	End Property
-
-	Private _Properties_Import_DarwinCore As clsImport_DarwinCore_Properties
-
-	Public Property Properties_Import_DarwinCore As clsImport_DarwinCore_Properties
-		Get
-			Return _Properties_Import_DarwinCore
-		End Get
-		Set(value As clsImport_DarwinCore_Properties)
-			_Properties_Import_DarwinCore = value
 		End Set
 	End Property
 
@@ -419,7 +51,6 @@ Partial Public Class clsImport
 		End Get
 	End Property
 
-
 #End Region
 
 #Region " Privat: Übersetzungstabellen "
@@ -431,16 +62,16 @@ Partial Public Class clsImport
 	Private ReadOnly Property LogAction As BaseClasses.clsEnums.eAction
 		Get
 			Select Case Type
-				Case BaseClasses.clsEnums.eImportTypes.ExcelOrte,
-						BaseClasses.clsEnums.eImportTypes.ExcelBeob
+				Case BaseClasses.clsEnums.eImportTypes.Excel_Orte,
+						BaseClasses.clsEnums.eImportTypes.Excel_Beobachtungen
 					Return BaseClasses.clsEnums.eAction.ImportExcel
-				Case BaseClasses.clsEnums.eImportTypes.ExcelBatBase
+				Case BaseClasses.clsEnums.eImportTypes.Excel_BatBase
 					Return BaseClasses.clsEnums.eAction.ImportBatBase
-				Case BaseClasses.clsEnums.eImportTypes.MultiBasecsFile,
-						BaseClasses.clsEnums.eImportTypes.MultiBaseCS_RemoteStorage,
-						BaseClasses.clsEnums.eImportTypes.MultiBaseCS_LocalStorage
+				Case BaseClasses.clsEnums.eImportTypes.MBCS_File,
+						BaseClasses.clsEnums.eImportTypes.MBCS_Online,
+						BaseClasses.clsEnums.eImportTypes.MBCS_File
 					Return BaseClasses.clsEnums.eAction.ImportMBCS
-				Case BaseClasses.clsEnums.eImportTypes.ReferenceFile
+				Case BaseClasses.clsEnums.eImportTypes.MBREF_Referenzlistenupdate
 					Return BaseClasses.clsEnums.eAction.ImportReference
 				Case Else
 					Return BaseClasses.clsEnums.eAction.ImportOrteUndGebiete
@@ -469,34 +100,34 @@ Partial Public Class clsImport
 	Public Property UseTransaction As Boolean
 		Get
 			Select Case Type
-				Case BaseClasses.clsEnums.eImportTypes.ReferenceFile,
-									BaseClasses.clsEnums.eImportTypes.ExcelBatBase,
-									BaseClasses.clsEnums.eImportTypes.ExcelBeob,
-									BaseClasses.clsEnums.eImportTypes.ExcelOrte,
+				Case BaseClasses.clsEnums.eImportTypes.MBREF_Referenzlistenupdate,
+									BaseClasses.clsEnums.eImportTypes.Excel_BatBase,
+									BaseClasses.clsEnums.eImportTypes.Excel_Beobachtungen,
+									BaseClasses.clsEnums.eImportTypes.Excel_Orte,
 									BaseClasses.clsEnums.eImportTypes.FischartenKataster,
-									BaseClasses.clsEnums.eImportTypes.MultiBasecsFile,
-									BaseClasses.clsEnums.eImportTypes.MultiBaseCS_LocalStorage,
-									BaseClasses.clsEnums.eImportTypes.MultiBaseCS_RemoteStorage,
+									BaseClasses.clsEnums.eImportTypes.MBCS_File,
+									BaseClasses.clsEnums.eImportTypes.MBCS_File,
+									BaseClasses.clsEnums.eImportTypes.MBCS_Online,
 									BaseClasses.clsEnums.eImportTypes.Images,
-									BaseClasses.clsEnums.eImportTypes.Access,
-									BaseClasses.clsEnums.eImportTypes.FloraMV,
-									BaseClasses.clsEnums.eImportTypes.FlorWin,
-									BaseClasses.clsEnums.eImportTypes.OrnitZoischXML,
-									BaseClasses.clsEnums.eImportTypes.FFH_Monitoring,
+									BaseClasses.clsEnums.eImportTypes.MDB_Beobachtungen,
+									BaseClasses.clsEnums.eImportTypes.XML_FloraMV,
+									BaseClasses.clsEnums.eImportTypes.XML_FlorWin,
+									BaseClasses.clsEnums.eImportTypes.XML_Ornitho,
+									BaseClasses.clsEnums.eImportTypes.XML_FFH_Monitoring,
 									BaseClasses.clsEnums.eImportTypes.FFH_Monitoring_MDB,
-									BaseClasses.clsEnums.eImportTypes.WinArtDB,
-									BaseClasses.clsEnums.eImportTypes.InsectisAusAustauschformat,
-									BaseClasses.clsEnums.eImportTypes.OnlineDatabaseCloud,
-									BaseClasses.clsEnums.eImportTypes.OnlineNaturgucker,
-									BaseClasses.clsEnums.eImportTypes.OnlineArtenfinder,
-									BaseClasses.clsEnums.eImportTypes.OnlineOrnitho,
-									BaseClasses.clsEnums.eImportTypes.OnlineWerbeo,
-									BaseClasses.clsEnums.eImportTypes.ImportFile,
+									BaseClasses.clsEnums.eImportTypes.WinArt,
+									BaseClasses.clsEnums.eImportTypes.Insectis,
+									BaseClasses.clsEnums.eImportTypes.MBCS_Cloud,
+									BaseClasses.clsEnums.eImportTypes.REST_Naturgucker,
+									BaseClasses.clsEnums.eImportTypes.REST_Artenfinder,
+									BaseClasses.clsEnums.eImportTypes.REST_Ornitho,
+									BaseClasses.clsEnums.eImportTypes.REST_Werbeo,
+									BaseClasses.clsEnums.eImportTypes.FILE_Beobachtungen,
 									BaseClasses.clsEnums.eImportTypes.Biofliege,
 									BaseClasses.clsEnums.eImportTypes.DarwinCore
 					Return True
 
-				Case BaseClasses.clsEnums.eImportTypes.OnlineInSax
+				Case BaseClasses.clsEnums.eImportTypes.REST_InSax
 					Return False
 
 				Case Else
@@ -509,14 +140,13 @@ Partial Public Class clsImport
 
 	End Property
 
-
 	''' <summary>
 	''' Only FFH_Monitoring accepts several files. Every other type returns False.
 	''' </summary>
 	Public ReadOnly Property AllowMultiFiles As Boolean
 		Get
 			Select Case Type
-				Case BaseClasses.clsEnums.eImportTypes.FFH_Monitoring
+				Case BaseClasses.clsEnums.eImportTypes.XML_FFH_Monitoring
 					Return True
 			End Select
 			Return False
@@ -544,7 +174,6 @@ Partial Public Class clsImport
 	End Property
 
 #End Region
-
 
 	''' <summary>
 	''' Runs for the WorkCanceled event of every import object. The _IsCanceled check makes the
@@ -595,7 +224,7 @@ Partial Public Class clsImport
 			Dim fileExt As String
 
 			Select Case Type
-				Case BaseClasses.clsEnums.eImportTypes.MultiBasecsFile, BaseClasses.clsEnums.eImportTypes.MultiBaseCS_LocalStorage
+				Case BaseClasses.clsEnums.eImportTypes.MBCS_File, BaseClasses.clsEnums.eImportTypes.MBCS_File
 					' For these two types _FileName must be set, because Trim is called on the
 					' result of GetExtension.
 					fileExt = IO.Path.GetExtension(_FileName).Trim.ToLower
@@ -635,57 +264,57 @@ Partial Public Class clsImport
 					_Application.AddLog(LogAction, "Import abgebrochen: Darwin Core-Archiv", NumWorkDone & " verarbeitet", -1, -1)
 				Case BaseClasses.clsEnums.eImportTypes.Biofliege
 					_Application.AddLog(LogAction, "Import abgebrochen: Biofliege", NumWorkDone & " verarbeitet", -1, -1)
-				Case BaseClasses.clsEnums.eImportTypes.ExcelBatBase
+				Case BaseClasses.clsEnums.eImportTypes.Excel_BatBase
 					_Application.AddLog(LogAction, "Import abgebrochen: Excel-Datei (BatBase)" & DatenverlustString, "Importdatei: " & _FileName & ", " & NumWorkDone & " verarbeitet", -1, -1)
-				Case BaseClasses.clsEnums.eImportTypes.ExcelBeob
+				Case BaseClasses.clsEnums.eImportTypes.Excel_Beobachtungen
 					_Application.AddLog(LogAction, "Import abgebrochen: Excel-Datei" & DatenverlustString, "Importdatei: " & _FileName & ", " & NumWorkDone & " verarbeitet", -1, -1)
-				Case BaseClasses.clsEnums.eImportTypes.ExcelOrte
+				Case BaseClasses.clsEnums.eImportTypes.Excel_Orte
 					_Application.AddLog(LogAction, "Import abgebrochen: Excel-Datei (Orte und Gebiete)" & DatenverlustString, "Importdatei: " & _FileName & ", " & NumWorkDone & " verarbeitet", -1, -1)
 				Case BaseClasses.clsEnums.eImportTypes.FischartenKataster
 					_Application.AddLog(LogAction, "Import abgebrochen: Fischartenkataster" & DatenverlustString, "Importdatei: " & _FileName & ", " & NumWorkDone & " verarbeitet", -1, -1)
-				Case BaseClasses.clsEnums.eImportTypes.MultiBasecsFile
+				Case BaseClasses.clsEnums.eImportTypes.MBCS_File
 					' The MBCS types pass the inserted and updated counts for Beobachtungen.
 					' All other cases pass -1 for both.
 					_Application.AddLog(LogAction, "Import abgebrochen: MultiBaseCS-Datei" & DatenverlustString, "Importdatei: " & _FileName, _Import_MBCS_MultiBaseCS.Counter_Inserted(Tables.clsTables.eTables.Beobachtungen), _Import_MBCS_MultiBaseCS.Counter_Updated(Tables.clsTables.eTables.Beobachtungen))
-				Case BaseClasses.clsEnums.eImportTypes.MultiBaseCS_LocalStorage
+				Case BaseClasses.clsEnums.eImportTypes.MBCS_File
 					_Application.AddLog(LogAction, "Import abgebrochen: MultiBaseCS-Datenbank" & DatenverlustString, "Importdatei: " & _FileName, _Import_MBCS_MultiBaseCS.Counter_Inserted(Tables.clsTables.eTables.Beobachtungen), _Import_MBCS_MultiBaseCS.Counter_Updated(Tables.clsTables.eTables.Beobachtungen))
-				Case BaseClasses.clsEnums.eImportTypes.MultiBaseCS_RemoteStorage
+				Case BaseClasses.clsEnums.eImportTypes.MBCS_Online
 					' Remote storage has no local file, so the storage ID is logged instead of
 					' _FileName.
 					_Application.AddLog(LogAction, "Import abgebrochen: MultiBaseCS-Online-Speicher" & DatenverlustString, "Speicher-ID: " & Properties_Import_MBCS_MultiBaseCS.MBCSStorage_ID_Storage, _Import_MBCS_MultiBaseCS.Counter_Inserted(Tables.clsTables.eTables.Beobachtungen), _Import_MBCS_MultiBaseCS.Counter_Updated(Tables.clsTables.eTables.Beobachtungen))
-				Case BaseClasses.clsEnums.eImportTypes.PdfDokumente
+				Case BaseClasses.clsEnums.eImportTypes.Images
 					_Application.AddLog(LogAction, "Import abgebrochen: Bilder und Dokumente" & DatenverlustString, "Importdatei: " & _FileName & ", " & NumWorkDone & " verarbeitet", -1, -1)
-				Case BaseClasses.clsEnums.eImportTypes.ShapeOrte
+				Case BaseClasses.clsEnums.eImportTypes.Shape_Orte
 					_Application.AddLog(LogAction, "Import abgebrochen: Shape-Datei (Orte und Gebiete)" & DatenverlustString, "Importdatei: " & _FileName & ", " & NumWorkDone & " verarbeitet", -1, -1)
 				Case BaseClasses.clsEnums.eImportTypes.FFH_Monitoring_MDB
 					_Application.AddLog(LogAction, "Import abgebrochen: Access-Datenbank (FFH-Monitoring)" & DatenverlustString, "Importdatei: " & _FileName & ", " & NumWorkDone & " verarbeitet", -1, -1)
-				Case BaseClasses.clsEnums.eImportTypes.FloraMV
+				Case BaseClasses.clsEnums.eImportTypes.XML_FloraMV
 					_Application.AddLog(LogAction, "Import abgebrochen: XML-Datei (FloraMV)" & DatenverlustString, "Importdatei: " & _FileName & ", " & NumWorkDone & " verarbeitet", -1, -1)
-				Case BaseClasses.clsEnums.eImportTypes.FlorWin
+				Case BaseClasses.clsEnums.eImportTypes.XML_FlorWin
 					_Application.AddLog(LogAction, "Import abgebrochen: XML-Datei (FlorWIN)" & DatenverlustString, "Importdatei: " & _FileName & ", " & NumWorkDone & " verarbeitet", -1, -1)
-				Case BaseClasses.clsEnums.eImportTypes.OrnitZoischXML
+				Case BaseClasses.clsEnums.eImportTypes.XML_Ornitho
 					_Application.AddLog(LogAction, "Import abgebrochen: XML-Datei (Ornitho.de)" & DatenverlustString, "Importdatei: " & _FileName & ", " & NumWorkDone & " verarbeitet", -1, -1)
-				Case BaseClasses.clsEnums.eImportTypes.FFH_Monitoring
+				Case BaseClasses.clsEnums.eImportTypes.XML_FFH_Monitoring
 					_Application.AddLog(LogAction, "Import abgebrochen: XML-Datei (FFH-Monitoring)" & DatenverlustString, "Importdatei: " & _FileName & ", " & NumWorkDone & " verarbeitet", -1, -1)
 				Case BaseClasses.clsEnums.eImportTypes.Images
 					' Properties_Import_Images must be set for an Images cancel, because its
 					' file count goes into the log.
 					_Application.AddLog(LogAction, "Import abgebrochen: Bilddateien" & DatenverlustString, "Anzahl Bilddateien: " & Properties_Import_Images.Files.Count & ", " & NumWorkDone & " verarbeitet", -1, -1)
-				Case BaseClasses.clsEnums.eImportTypes.Access
+				Case BaseClasses.clsEnums.eImportTypes.MDB_Beobachtungen
 					_Application.AddLog(LogAction, "Import abgebrochen: Access-Datenbank" & DatenverlustString, "Importdatei: " & _FileName & ", " & NumWorkDone & " verarbeitet", -1, -1)
-				Case BaseClasses.clsEnums.eImportTypes.ReferenceFile
+				Case BaseClasses.clsEnums.eImportTypes.MBREF_Referenzlistenupdate
 					_Application.AddLog(LogAction, "Import abgebrochen: Referenz" & DatenverlustString, "Importdatei: " & _FileName & ", " & NumWorkDone & " verarbeitet", -1, -1)
-				Case BaseClasses.clsEnums.eImportTypes.WinArtDB
+				Case BaseClasses.clsEnums.eImportTypes.WinArt
 					' Properties_Import_WinArt must be set for a WinArtDB cancel, because its
 					' file count is logged instead of _FileName.
 					_Application.AddLog(LogAction, "Import abgebrochen: WinArt-Datenbank" & DatenverlustString, "Importdateien: " & Properties_Import_WinArt.Files.Count & ", " & NumWorkDone & " verarbeitet", -1, -1)
-				Case BaseClasses.clsEnums.eImportTypes.OnlineDatabaseCloud
+				Case BaseClasses.clsEnums.eImportTypes.MBCS_Cloud
 					_Application.AddLog(LogAction, "Import abgebrochen: Webservice (datenspeicher.example)" & DatenverlustString, NumWorkDone & " verarbeitet", -1, -1)
-				Case BaseClasses.clsEnums.eImportTypes.OnlineNaturgucker
+				Case BaseClasses.clsEnums.eImportTypes.REST_Naturgucker
 					_Application.AddLog(LogAction, "Import abgebrochen: Webservice (naturgucker.de)" & DatenverlustString, NumWorkDone & " verarbeitet", -1, -1)
-				Case BaseClasses.clsEnums.eImportTypes.OnlineArtenfinder
+				Case BaseClasses.clsEnums.eImportTypes.REST_Artenfinder
 					_Application.AddLog(LogAction, "Import abgebrochen: Webservice (artenfinder.net)" & DatenverlustString, NumWorkDone & " verarbeitet", -1, -1)
-				Case BaseClasses.clsEnums.eImportTypes.OnlineWerbeo
+				Case BaseClasses.clsEnums.eImportTypes.REST_Werbeo
 					' SurveyName must not be Nothing. If it is blank, only the portal name is
 					' logged.
 					If Properties_Import_Werbeo.SurveyName.Trim <> "" Then
@@ -693,23 +322,23 @@ Partial Public Class clsImport
 					Else
 						_Application.AddLog(LogAction, "Import abgebrochen: Webservice (Werbeo, Portal: " & Properties_Import_Werbeo.PortalName & ")" & DatenverlustString, NumWorkDone & " verarbeitet", -1, -1)
 					End If
-				Case BaseClasses.clsEnums.eImportTypes.OnlineInSax
+				Case BaseClasses.clsEnums.eImportTypes.REST_InSax
 					_Application.AddLog(LogAction, "Import abgebrochen: Webservice (Insekten-Portale, Portal: " & Properties_Import_InSax.PortalName & ")" & DatenverlustString, NumWorkDone & " verarbeitet", -1, -1)
-				Case BaseClasses.clsEnums.eImportTypes.OnlineOrnitho
+				Case BaseClasses.clsEnums.eImportTypes.REST_Ornitho
 					_Application.AddLog(LogAction, "Import abgebrochen: Webservice (ornitho.de)" & DatenverlustString, NumWorkDone & " verarbeitet", -1, -1)
-				Case BaseClasses.clsEnums.eImportTypes.InsectisAusAustauschformat
+				Case BaseClasses.clsEnums.eImportTypes.Insectis
 					Select Case Properties_Import_Insectis.Type
 						Case clsEnums.eTypeInsectis.Insectis
 							_Application.AddLog(LogAction, "Import abgebrochen: InsectIS-Austauschformat" & DatenverlustString, "Importdatei: " & _FileName & ", " & NumWorkDone & " verarbeitet", -1, -1)
 						Case clsEnums.eTypeInsectis.Mykis
 							_Application.AddLog(LogAction, "Import abgebrochen: MykIS-Austauschformat" & DatenverlustString, "Importdatei: " & _FileName & ", " & NumWorkDone & " verarbeitet", -1, -1)
 					End Select
-				Case BaseClasses.clsEnums.eImportTypes.CorrectionList
+				Case BaseClasses.clsEnums.eImportTypes.Tables
 					Select Case Properties_Import_Table.Table_Type
 						Case BaseClasses.clsEnums.eInterfaceTableType.VerschiedeneKorrekturen
 							_Application.AddLog(LogAction, "Import abgebrochen: Korrekturliste" & DatenverlustString, "Speicher-ID: " & Properties_Import_Table.Storage_ID_Storage & ", " & NumWorkDone & " verarbeitet", -1, -1)
 					End Select
-				Case BaseClasses.clsEnums.eImportTypes.ImportFile
+				Case BaseClasses.clsEnums.eImportTypes.FILE_Beobachtungen
 					' TableName must not be Nothing. If it is blank, the table part is left
 					' out of the log text.
 					If Properties_Import_File_Beobachtungen.TableName.Trim = "" Then
@@ -720,7 +349,7 @@ Partial Public Class clsImport
 			End Select
 
 			Select Case Type
-				Case BaseClasses.clsEnums.eImportTypes.MultiBasecsFile, BaseClasses.clsEnums.eImportTypes.MultiBaseCS_RemoteStorage
+				Case BaseClasses.clsEnums.eImportTypes.MBCS_File, BaseClasses.clsEnums.eImportTypes.MBCS_Online
 					' The dataset is released only for file and remote-storage imports.
 					' LocalStorage keeps its Dataset.
 					If Properties_Import_MBCS_MultiBaseCS.Dataset IsNot Nothing Then Properties_Import_MBCS_MultiBaseCS.Dataset = Nothing

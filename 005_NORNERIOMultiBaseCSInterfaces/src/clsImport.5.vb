@@ -16,19 +16,19 @@ Partial Public Class clsImport
       ' Never returns Nothing. A type whose importer was not created, or a type not listed here,
       ' gives an empty list, so callers can loop without a null check.
       Select Case Type
-        Case eImportTypes.MBCS_DarwinCore
+        Case eImportTypes.DarwinCore
           If _Import_DarwinCore Is Nothing Then Return New List(Of clsLogItem)
           Return _Import_DarwinCore.ImportErrors
-        Case eImportTypes.MBCS_Biofliege
+        Case eImportTypes.Biofliege
           If _Import_Biofliege Is Nothing Then Return New List(Of clsLogItem)
           Return _Import_Biofliege.ImportErrors
         Case eImportTypes.FFH_Monitoring_MDB
           If _Import_FFH_Monitoring_MDB Is Nothing Then Return New List(Of clsLogItem)
           Return _Import_FFH_Monitoring_MDB.ImportErrors
-        Case eImportTypes.FlorWin
+        Case eImportTypes.XML_FlorWin
           If _Import_FlorWin Is Nothing Then Return New List(Of clsLogItem)
           Return _Import_FlorWin.ImportErrors
-        Case eImportTypes.FFH_Monitoring
+        Case eImportTypes.XML_FFH_Monitoring
           If _Import_FFH_Monitoring Is Nothing Then Return New List(Of clsLogItem)
           Return _Import_FFH_Monitoring.ImportErrors
         Case eImportTypes.MBFiles
@@ -37,7 +37,7 @@ Partial Public Class clsImport
         Case eImportTypes.Shape_Orte
           If _Import_Shape_Orte Is Nothing Then Return New List(Of clsLogItem)
           Return _Import_Shape_Orte.ImportErrors
-        Case eImportTypes.FloraMV
+        Case eImportTypes.XML_FloraMV
           If _Import_FloraMV Is Nothing Then Return New List(Of clsLogItem)
           Return _Import_FloraMV.ImportErrors
         ' Both Excel observation variants are run by the same importer.
@@ -53,18 +53,18 @@ Partial Public Class clsImport
         Case eImportTypes.Excel_BatBase_LogFlights
           If _Import_Excel_BatBase Is Nothing Then Return New List(Of clsLogItem)
           Return _Import_Excel_BatBase.ImportErrors
-        Case eImportTypes.MBCS_MultiBaseCS
+        Case eImportTypes.MBCS_File
           If _Import_MBCS_MultiBaseCS Is Nothing Then Return New List(Of clsLogItem)
           Return _Import_MBCS_MultiBaseCS.ImportErrors
         ' Referenzlistenupdate has no importer of its own and reports the errors of the
         ' MultiBaseCS importer.
-        Case eImportTypes.MBCS_Referenzlistenupdate
+        Case eImportTypes.MBREF_Referenzlistenupdate
           If _Import_MBCS_MultiBaseCS Is Nothing Then Return New List(Of clsLogItem)
           Return _Import_MBCS_MultiBaseCS.ImportErrors
         Case eImportTypes.Images
           If _Import_Images Is Nothing Then Return New List(Of clsLogItem)
           Return _Import_Images.ImportErrors
-        Case eImportTypes.MBRef
+        Case eImportTypes.MBREF_Referenzlistenupdate
           If _Import_MBRef Is Nothing Then Return New List(Of clsLogItem)
           Return _Import_MBRef.ImportErrors
         Case eImportTypes.WinArt
@@ -93,7 +93,7 @@ Partial Public Class clsImport
         Case eImportTypes.REST_Ornitho, eImportTypes.REST_Ornitho_und_Naturgucker
           If _Import_REST_Ornitho Is Nothing Then Return New List(Of clsLogItem)
           Return _Import_REST_Ornitho.ImportErrors
-        Case eImportTypes.File_Beobachtungen
+        Case eImportTypes.FILE_Beobachtungen
           If _Import_File_Beobachtungen Is Nothing Then Return New List(Of clsLogItem)
           Return _Import_File_Beobachtungen.ImportErrors
         Case Else
@@ -109,7 +109,7 @@ Partial Public Class clsImport
       ' The empty Case lets only the two MBCS types go on to build the table. Every other type
       ' returns Nothing, because the code below reads only _Import_MBCS_MultiBaseCS.
       Select Case Type
-        Case eImportTypes.MBCS_MultiBaseCS, eImportTypes.MBCS_Referenzlistenupdate
+        Case eImportTypes.MBCS_File, eImportTypes.MBREF_Referenzlistenupdate
         Case Else
           Return Nothing
       End Select
@@ -179,7 +179,7 @@ Partial Public Class clsImport
     Get
       ' Same gate as for the info items: only the two MBCS types have change lists here.
       Select Case Type
-        Case eImportTypes.MBCS_MultiBaseCS, eImportTypes.MBCS_Referenzlistenupdate
+        Case eImportTypes.MBCS_File, eImportTypes.MBREF_Referenzlistenupdate
         Case Else
           Return Nothing
       End Select

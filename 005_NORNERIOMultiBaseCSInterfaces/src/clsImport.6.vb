@@ -24,7 +24,7 @@ Partial Public Class clsImport
                 ' These three types read the Informations list straight from the MultiBaseCS
                 ' importer. ImportStat has no case for them and would return an empty
                 ' statistic, which would leave the table without rows.
-                Case eImportTypes.MBCS_MultiBaseCS, eImportTypes.MBCS_MultiBaseCS_Update, eImportTypes.Files_MBCS_Surfaces
+                Case eImportTypes.MBCS_File, eImportTypes.MBCS_MultiBaseCS_Update, eImportTypes.Files_MBCS_Surfaces
                     'Global-Informationen
                     DC = New DataColumn("Information", System.Type.GetType("System.String"))
                     ' The column is added even when the importer is missing or has no
@@ -49,7 +49,7 @@ Partial Public Class clsImport
                 ' information the table gets Referenz and Information. With only global
                 ' information it gets just Information. With both lists empty it has no
                 ' columns and no rows at all.
-                Case eImportTypes.FFH_Monitoring
+                Case eImportTypes.XML_FFH_Monitoring
                     'Referenzen
                     If ImportStat.ExtendedInformation.Count > 0 Then
                         DC = New DataColumn("Referenz", System.Type.GetType("System.String"))
@@ -135,7 +135,7 @@ Partial Public Class clsImport
             ' statistic instead of Nothing.
             Select Case Type
 
-                Case eImportTypes.Files_Biofliege
+                Case eImportTypes.Biofliege
                     If _Import_Biofliege Is Nothing Then
                         ' While the importer is missing, every call builds a fresh
                         ' clsImportStat. Anything written to the returned object is lost, and
@@ -144,37 +144,37 @@ Partial Public Class clsImport
                     End If
                     Return _Import_Biofliege.ImportStat
 
-                Case eImportTypes.Files_FFH_Monitoring_MDB
+                Case eImportTypes.FFH_Monitoring_MDB
                     If _Import_FFH_Monitoring_MDB Is Nothing Then
                         Return New clsImportStat
                     End If
                     Return _Import_FFH_Monitoring_MDB.ImportStat
 
-                Case eImportTypes.Files_FlorWin
+                Case eImportTypes.XML_FlorWin
                     If _Import_FlorWin Is Nothing Then
                         Return New clsImportStat
                     End If
                     Return _Import_FlorWin.ImportStat
 
-                Case clsEnums.eImportTypes.FFH_Monitoring
+                Case clsEnums.eImportTypes.XML_FFH_Monitoring
                     If _Import_FFH_Monitoring Is Nothing Then
                         Return New clsImportStat
                     End If
                     Return _Import_FFH_Monitoring.ImportStat
 
-                Case eImportTypes.Files_MBFiles
+                Case eImportTypes.MBFiles
                     If _Import_MBFiles Is Nothing Then
                         Return New clsImportStat
                     End If
                     Return _Import_MBFiles.ImportStat
 
-                Case eImportTypes.Files_Shape_Locations
+                Case eImportTypes.Shape_Orte
                     If _Import_Shape_Orte Is Nothing Then
                         Return New clsImportStat
                     End If
                     Return _Import_Shape_Orte.ImportStat
 
-                Case eImportTypes.Files_FloraMV
+                Case eImportTypes.XML_FloraMV
                     If _Import_FloraMV Is Nothing Then
                         Return New clsImportStat
                     End If
@@ -182,79 +182,79 @@ Partial Public Class clsImport
 
                 ' Both Excel observation types use the single _Import_Excel_Beobachtungen
                 ' importer.
-                Case eImportTypes.Files_Excel_Beobachtungen, eImportTypes.Files_Excel_Beobachtungen_Umwelt
+                Case eImportTypes.Excel_Beobachtungen, eImportTypes.Files_Excel_Beobachtungen_Umwelt
                     If _Import_Excel_Beobachtungen Is Nothing Then
                         Return New clsImportStat
                     End If
                     Return _Import_Excel_Beobachtungen.ImportStat
 
-                Case eImportTypes.Files_Excel_Orte
+                Case eImportTypes.Excel_Orte
                     If _Import_Excel_Orte Is Nothing Then
                         Return New clsImportStat
                     End If
                     Return _Import_Excel_Orte.ImportStat
 
-                Case eImportTypes.Files_Fischartenkataster
+                Case eImportTypes.FischartenKataster
                     If _Import_FischartenKataster Is Nothing Then
                         Return New clsImportStat
                     End If
                     Return _Import_FischartenKataster.ImportStat
 
-                Case eImportTypes.Files_Excel_BatBase
+                Case eImportTypes.Excel_BatBase
                     If _Import_Excel_BatBase Is Nothing Then
                         Return New clsImportStat
                     End If
                     Return _Import_Excel_BatBase.ImportStat
 
-                Case eImportTypes.Files_Images
+                Case eImportTypes.Images
                     If _Import_Images Is Nothing Then
                         Return New clsImportStat
                     End If
                     Return _Import_Images.ImportStat
 
-                Case eImportTypes.XML_Reference
+                Case eImportTypes.MBREF_Referenzlistenupdate
                     If _Import_MBRef Is Nothing Then
                         Return New clsImportStat
                     End If
                     Return _Import_MBRef.ImportStat
 
-                Case eImportTypes.Files_WinArt
+                Case eImportTypes.WinArt
                     If _Import_WinArt Is Nothing Then
                         Return New clsImportStat
                     End If
                     Return _Import_WinArt.ImportStat
 
-                Case eImportTypes.Files_Insectis
+                Case eImportTypes.Insectis
                     If _Import_Insectis Is Nothing Then
                         Return New clsImportStat
                     End If
                     Return _Import_Insectis.ImportStat
 
-                Case eImportTypes.Rest_Naturgucker
+                Case eImportTypes.REST_Naturgucker
                     If _Import_REST_Naturgucker Is Nothing Then
                         Return New clsImportStat
                     End If
                     Return _Import_REST_Naturgucker.ImportStat
 
-                Case eImportTypes.Rest_Artenfinder
+                Case eImportTypes.REST_Artenfinder
                     If _Import_REST_Artenfinder Is Nothing Then
                         Return New clsImportStat
                     End If
                     Return _Import_REST_Artenfinder.ImportStat
 
-                Case eImportTypes.Rest_werbeo
+                Case eImportTypes.REST_Werbeo
                     If _Import_REST_Werbeo Is Nothing Then
                         Return New clsImportStat
                     End If
                     Return _Import_REST_Werbeo.ImportStat
 
-                Case eImportTypes.Rest_InSax
+                Case eImportTypes.REST_InSax
                     If _Import_REST_InSax Is Nothing Then
                         Return New clsImportStat
                     End If
                     Return _Import_REST_InSax.ImportStat
 
-                Case eImportTypes.Cloud
+                Case eImportTypes.MBCS_Cloud
                     If _Import_Cloud Is Nothing Then
                         Return New clsImportStat
                     End If
@@ -262,19 +262,19 @@ Partial Public Class clsImport
 
                 ' Rest_Ornitho and WinART_Observations both use the _Import_REST_Ornitho
                 ' importer, so both types show the same statistic object.
-                Case eImportTypes.Rest_Ornitho, eImportTypes.WinART_Observations
+                Case eImportTypes.REST_Ornitho, eImportTypes.WinArt
                     If _Import_REST_Ornitho Is Nothing Then
                         Return New clsImportStat
                     End If
                     Return _Import_REST_Ornitho.ImportStat
 
-                Case eImportTypes.Files_Observations
+                Case eImportTypes.FILE_Beobachtungen
                     If _Import_File_Beobachtungen Is Nothing Then
                         Return New clsImportStat
                     End If
                     Return _Import_File_Beobachtungen.ImportStat
 
-                Case eImportTypes.Files_Darwin_Core
+                Case eImportTypes.DarwinCore
                     If _Import_DarwinCore Is Nothing Then
                         Return New clsImportStat
                     End If
@@ -303,13 +303,13 @@ Partial Public Class clsImport
             Select Case Type
 
 
-                Case eImportTypes.Files_Biofliege
+                Case eImportTypes.Biofliege
                     If _Import_Biofliege Is Nothing Then
                         Return clsEnums.eImportState.NoImport
                     End If
                     Return _Import_Biofliege.WorkState
 
-                Case eImportTypes.Files_FFH_Monitoring_MDB
+                Case eImportTypes.FFH_Monitoring_MDB
                     If _Import_FFH_Monitoring_MDB Is Nothing Then
                         Return clsEnums.eImportState.NoImport
                     End If
@@ -318,129 +318,129 @@ Partial Public Class clsImport
                 ' Rest_Ornitho is handled here and WinART_Observations further down. Both read
                 ' the same _Import_REST_Ornitho instance, so the two types always report one
                 ' shared state.
-                Case eImportTypes.Rest_Ornitho
+                Case eImportTypes.REST_Ornitho
                     If _Import_REST_Ornitho Is Nothing Then
                         Return clsEnums.eImportState.NoImport
                     End If
                     Return _Import_REST_Ornitho.WorkState
 
-                Case eImportTypes.Files_FlorWin
+                Case eImportTypes.XML_FlorWin
                     If _Import_FlorWin Is Nothing Then
                         Return clsEnums.eImportState.NoImport
                     End If
                     Return _Import_FlorWin.WorkState
 
-                Case clsEnums.eImportTypes.FFH_Monitoring
+                Case clsEnums.eImportTypes.XML_FFH_Monitoring
                     If _Import_FFH_Monitoring Is Nothing Then
                         Return clsEnums.eImportState.NoImport
                     End If
                     Return _Import_FFH_Monitoring.WorkState
 
-                Case eImportTypes.Files_MBFiles
+                Case eImportTypes.MBFiles
                     If _Import_MBFiles Is Nothing Then
                         Return clsEnums.eImportState.NoImport
                     End If
                     Return _Import_MBFiles.WorkState
 
-                Case eImportTypes.Files_Shape_Locations
+                Case eImportTypes.Shape_Orte
                     If _Import_Shape_Orte Is Nothing Then
                         Return clsEnums.eImportState.NoImport
                     End If
                     Return _Import_Shape_Orte.WorkState
 
-                Case eImportTypes.Files_FloraMV
+                Case eImportTypes.XML_FloraMV
                     If _Import_FloraMV Is Nothing Then
                         Return clsEnums.eImportState.NoImport
                     End If
                     Return _Import_FloraMV.WorkState
 
-                Case eImportTypes.Files_Excel_Beobachtungen, eImportTypes.Files_Excel_Beobachtungen_Umwelt
+                Case eImportTypes.Excel_Beobachtungen, eImportTypes.Files_Excel_Beobachtungen_Umwelt
                     If _Import_Excel_Beobachtungen Is Nothing Then
                         Return clsEnums.eImportState.NoImport
                     End If
                     Return _Import_Excel_Beobachtungen.WorkState
 
-                Case eImportTypes.Files_Excel_Orte
+                Case eImportTypes.Excel_Orte
                     If _Import_Excel_Orte Is Nothing Then
                         Return clsEnums.eImportState.NoImport
                     End If
                     Return _Import_Excel_Orte.WorkState
 
-                Case eImportTypes.Files_Fischartenkataster
+                Case eImportTypes.FischartenKataster
                     If _Import_FischartenKataster Is Nothing Then
                         Return clsEnums.eImportState.NoImport
                     End If
                     Return _Import_FischartenKataster.WorkState
 
-                Case eImportTypes.Files_Excel_BatBase
+                Case eImportTypes.Excel_BatBase
                     If _Import_Excel_BatBase Is Nothing Then
                         Return clsEnums.eImportState.NoImport
                     End If
                     Return _Import_Excel_BatBase.WorkState
 
                 ' All three MultiBaseCS types read one shared importer.
-                Case eImportTypes.MBCS_MultiBaseCS, eImportTypes.MBCS_MultiBaseCS_Update, eImportTypes.Files_MBCS_Surfaces
+                Case eImportTypes.MBCS_File, eImportTypes.MBCS_MultiBaseCS_Update, eImportTypes.Files_MBCS_Surfaces
                     If _Import_MBCS_MultiBaseCS Is Nothing Then
                         Return clsEnums.eImportState.NoImport
                     End If
                     Return _Import_MBCS_MultiBaseCS.WorkState
 
-                Case eImportTypes.Files_Images
+                Case eImportTypes.Images
                     If _Import_Images Is Nothing Then
                         Return clsEnums.eImportState.NoImport
                     End If
                     Return _Import_Images.WorkState
 
-                Case eImportTypes.XML_Reference
+                Case eImportTypes.MBREF_Referenzlistenupdate
                     If _Import_MBRef Is Nothing Then
                         Return clsEnums.eImportState.NoImport
                     End If
                     Return _Import_MBRef.WorkState
 
-                Case eImportTypes.Files_WinArt
+                Case eImportTypes.WinArt
                     If _Import_WinArt Is Nothing Then
                         Return clsEnums.eImportState.NoImport
                     End If
                     Return _Import_WinArt.WorkState
 
-                Case eImportTypes.Files_Insectis
+                Case eImportTypes.Insectis
                     If _Import_Insectis Is Nothing Then
                         Return clsEnums.eImportState.NoImport
                     End If
                     Return _Import_Insectis.WorkState
 
-                Case eImportTypes.Cloud
+                Case eImportTypes.MBCS_Cloud
                     If _Import_Cloud Is Nothing Then
                         Return clsEnums.eImportState.NoImport
                     End If
                     Return _Import_Cloud.WorkState
 
-                Case eImportTypes.Rest_Naturgucker
+                Case eImportTypes.REST_Naturgucker
                     If _Import_REST_Naturgucker Is Nothing Then
                         Return clsEnums.eImportState.NoImport
                     End If
                     Return _Import_REST_Naturgucker.WorkState
 
-                Case eImportTypes.Rest_Artenfinder
+                Case eImportTypes.REST_Artenfinder
                     If _Import_REST_Artenfinder Is Nothing Then
                         Return clsEnums.eImportState.NoImport
                     End If
                     Return _Import_REST_Artenfinder.WorkState
 
-                Case eImportTypes.Rest_werbeo
+                Case eImportTypes.REST_Werbeo
                     If _Import_REST_Werbeo Is Nothing Then
                         Return clsEnums.eImportState.NoImport
                     End If
                     Return _Import_REST_Werbeo.WorkState
 
-                Case eImportTypes.Rest_InSax
+                Case eImportTypes.REST_InSax
                     If _Import_REST_InSax Is Nothing Then
                         Return clsEnums.eImportState.NoImport
                     End If
                     Return _Import_REST_InSax.WorkState
 
 
-                Case eImportTypes.WinART_Observations
+                Case eImportTypes.WinArt
                     If _Import_REST_Ornitho Is Nothing Then
                         Return clsEnums.eImportState.NoImport
                     End If
@@ -454,7 +454,7 @@ Partial Public Class clsImport
                     End If
                     Return _Import_Table.WorkState
 
-                Case eImportTypes.Files_Observations
+                Case eImportTypes.FILE_Beobachtungen
                     If _Import_File_Beobachtungen Is Nothing Then
                         Return clsEnums.eImportState.NoImport
                     End If
@@ -473,62 +473,62 @@ Partial Public Class clsImport
             ' so the getter still reports NoImport afterwards.
             Select Case Type
 
-                Case eImportTypes.Files_Biofliege
+                Case eImportTypes.Biofliege
                     If _Import_Biofliege IsNot Nothing Then
                         _Import_Biofliege.WorkState = value
                     End If
 
-                Case eImportTypes.Files_FFH_Monitoring_MDB
+                Case eImportTypes.FFH_Monitoring_MDB
                     If _Import_FFH_Monitoring_MDB IsNot Nothing Then
                         _Import_FFH_Monitoring_MDB.WorkState = value
                     End If
 
-                Case eImportTypes.Rest_Ornitho
+                Case eImportTypes.REST_Ornitho
                     If _Import_REST_Ornitho IsNot Nothing Then
                         _Import_REST_Ornitho.WorkState = value
                     End If
 
-                Case eImportTypes.Files_FlorWin
+                Case eImportTypes.XML_FlorWin
                     If _Import_FlorWin IsNot Nothing Then
                         _Import_FlorWin.WorkState = value
                     End If
 
-                Case clsEnums.eImportTypes.FFH_Monitoring
+                Case clsEnums.eImportTypes.XML_FFH_Monitoring
                     If _Import_FFH_Monitoring IsNot Nothing Then
                         _Import_FFH_Monitoring.WorkState = value
                     End If
 
-                Case eImportTypes.Files_MBFiles
+                Case eImportTypes.MBFiles
                     If _Import_MBFiles IsNot Nothing Then
                         _Import_MBFiles.WorkState = value
                     End If
 
-                Case eImportTypes.Files_Shape_Locations
+                Case eImportTypes.Shape_Orte
                     If _Import_Shape_Orte IsNot Nothing Then
                         _Import_Shape_Orte.WorkState = value
                     End If
 
-                Case eImportTypes.Files_FloraMV
+                Case eImportTypes.XML_FloraMV
                     If _Import_FloraMV IsNot Nothing Then
                         _Import_FloraMV.WorkState = value
                     End If
 
-                Case eImportTypes.Files_Excel_Beobachtungen
+                Case eImportTypes.Excel_Beobachtungen
                     If _Import_Excel_Beobachtungen IsNot Nothing Then
                         _Import_Excel_Beobachtungen.WorkState = value
                     End If
 
-                Case eImportTypes.Files_Excel_Orte
+                Case eImportTypes.Excel_Orte
                     If _Import_Excel_Orte IsNot Nothing Then
                         _Import_Excel_Orte.WorkState = value
                     End If
 
-                Case eImportTypes.Files_Fischartenkataster
+                Case eImportTypes.FischartenKataster
                     If _Import_FischartenKataster IsNot Nothing Then
                         _Import_FischartenKataster.WorkState = value
                     End If
 
-                Case eImportTypes.Files_Excel_BatBase
+                Case eImportTypes.Excel_BatBase
                     If _Import_Excel_BatBase IsNot Nothing Then
                         _Import_Excel_BatBase.WorkState = value
                     End If
@@ -536,7 +536,7 @@ Partial Public Class clsImport
                 ' These three MultiBaseCS types are separate cases with identical bodies that
                 ' all write the one shared importer, matching the combined case in the getter.
                 ' A change to one of them has to be made to all three.
-                Case eImportTypes.MBCS_MultiBaseCS
+                Case eImportTypes.MBCS_File
                     If _Import_MBCS_MultiBaseCS IsNot Nothing Then
                         _Import_MBCS_MultiBaseCS.WorkState = value
                     End If
@@ -548,7 +548,7 @@ Partial Public Class clsImport
                     If _Import_MBCS_MultiBaseCS IsNot Nothing Then
                         _Import_MBCS_MultiBaseCS.WorkState = value
                     End If
-                Case eImportTypes.Files_Images
+                Case eImportTypes.Images
                     If _Import_Images IsNot Nothing Then
                         _Import_Images.WorkState = value
                     End If
@@ -559,47 +559,47 @@ Partial Public Class clsImport
                     If _Import_Excel_Beobachtungen IsNot Nothing Then
                         _Import_Excel_Beobachtungen.WorkState = value
                     End If
-                Case eImportTypes.XML_Reference
+                Case eImportTypes.MBREF_Referenzlistenupdate
                     If _Import_MBRef IsNot Nothing Then
                         _Import_MBRef.WorkState = value
                     End If
-                Case eImportTypes.Files_WinArt
+                Case eImportTypes.WinArt
                     If _Import_WinArt IsNot Nothing Then
                         _Import_WinArt.WorkState = value
                     End If
 
-                Case eImportTypes.Files_Insectis
+                Case eImportTypes.Insectis
                     If _Import_Insectis IsNot Nothing Then
                         _Import_Insectis.WorkState = value
                     End If
 
-                Case eImportTypes.Cloud
+                Case eImportTypes.MBCS_Cloud
                     If _Import_Cloud IsNot Nothing Then
                         _Import_Cloud.WorkState = value
                     End If
 
-                Case eImportTypes.Rest_Naturgucker
+                Case eImportTypes.REST_Naturgucker
                     If _Import_REST_Naturgucker IsNot Nothing Then
                         _Import_REST_Naturgucker.WorkState = value
                     End If
 
-                Case eImportTypes.Rest_Artenfinder
+                Case eImportTypes.REST_Artenfinder
                     If _Import_REST_Artenfinder IsNot Nothing Then
                         _Import_REST_Artenfinder.WorkState = value
                     End If
 
-                Case eImportTypes.Rest_werbeo
+                Case eImportTypes.REST_Werbeo
                     If _Import_REST_Werbeo IsNot Nothing Then
                         _Import_REST_Werbeo.WorkState = value
                     End If
 
-                Case eImportTypes.Rest_InSax
+                Case eImportTypes.REST_InSax
                     If _Import_REST_InSax IsNot Nothing Then
                         _Import_REST_InSax.WorkState = value
                     End If
 
                 ' Writes the same importer as the Rest_Ornitho case above.
-                Case eImportTypes.WinART_Observations
+                Case eImportTypes.WinArt
                     If _Import_REST_Ornitho IsNot Nothing Then
                         _Import_REST_Ornitho.WorkState = value
                     End If
@@ -609,7 +609,7 @@ Partial Public Class clsImport
                         _Import_Table.WorkState = value
                     End If
 
-                Case eImportTypes.Files_Observations
+                Case eImportTypes.FILE_Beobachtungen
                     If _Import_File_Beobachtungen IsNot Nothing Then
                         _Import_File_Beobachtungen.WorkState = value
                     End If
@@ -631,128 +631,128 @@ Partial Public Class clsImport
             ' this value must guard against zero.
             Select Case Type
 
-                Case eImportTypes.Files_Biofliege
+                Case eImportTypes.Biofliege
                     If _Import_Biofliege Is Nothing Then
                         Return 0
                     End If
                     Return _Import_Biofliege.NumToWork
 
-                Case eImportTypes.Files_FFH_Monitoring_MDB
+                Case eImportTypes.FFH_Monitoring_MDB
                     If _Import_FFH_Monitoring_MDB Is Nothing Then
                         Return 0
                     End If
                     Return _Import_FFH_Monitoring_MDB.NumToWork
 
-                Case eImportTypes.Files_FlorWin
+                Case eImportTypes.XML_FlorWin
                     If _Import_FlorWin Is Nothing Then
                         Return 0
                     End If
                     Return _Import_FlorWin.NumToWork
 
-                Case clsEnums.eImportTypes.FFH_Monitoring
+                Case clsEnums.eImportTypes.XML_FFH_Monitoring
                     If _Import_FFH_Monitoring Is Nothing Then
                         Return 0
                     End If
                     Return _Import_FFH_Monitoring.NumToWork
 
-                Case eImportTypes.Files_MBFiles
+                Case eImportTypes.MBFiles
                     If _Import_MBFiles Is Nothing Then
                         Return 0
                     End If
                     Return _Import_MBFiles.NumToWork
 
-                Case eImportTypes.Files_Shape_Locations
+                Case eImportTypes.Shape_Orte
                     If _Import_Shape_Orte Is Nothing Then
                         Return 0
                     End If
                     Return _Import_Shape_Orte.NumToWork
 
-                Case eImportTypes.Files_FloraMV
+                Case eImportTypes.XML_FloraMV
                     If _Import_FloraMV Is Nothing Then
                         Return 0
                     End If
                     Return _Import_FloraMV.NumToWork
 
-                Case eImportTypes.Files_Excel_Beobachtungen, eImportTypes.Files_Excel_Beobachtungen_Umwelt
+                Case eImportTypes.Excel_Beobachtungen, eImportTypes.Files_Excel_Beobachtungen_Umwelt
                     If _Import_Excel_Beobachtungen Is Nothing Then
                         Return 0
                     End If
                     Return _Import_Excel_Beobachtungen.NumToWork
 
-                Case eImportTypes.Files_Excel_Orte
+                Case eImportTypes.Excel_Orte
                     If _Import_Excel_Orte Is Nothing Then
                         Return 0
                     End If
                     Return _Import_Excel_Orte.NumToWork
 
-                Case eImportTypes.Files_Fischartenkataster
+                Case eImportTypes.FischartenKataster
                     If _Import_FischartenKataster Is Nothing Then
                         Return 0
                     End If
                     Return _Import_FischartenKataster.NumToWork
 
-                Case eImportTypes.Files_Excel_BatBase
+                Case eImportTypes.Excel_BatBase
                     If _Import_Excel_BatBase Is Nothing Then
                         Return 0
                     End If
                     Return _Import_Excel_BatBase.NumToWork
 
-                Case eImportTypes.Files_Images
+                Case eImportTypes.Images
                     If _Import_Images Is Nothing Then
                         Return 0
                     End If
                     Return _Import_Images.NumToWork
 
-                Case eImportTypes.XML_Reference
+                Case eImportTypes.MBREF_Referenzlistenupdate
                     If _Import_MBRef Is Nothing Then
                         Return 0
                     End If
                     Return _Import_MBRef.NumToWork
 
-                Case eImportTypes.Files_WinArt
+                Case eImportTypes.WinArt
                     If _Import_WinArt Is Nothing Then
                         Return 0
                     End If
                     Return _Import_WinArt.NumToWork
 
-                Case eImportTypes.Files_Insectis
+                Case eImportTypes.Insectis
                     If _Import_Insectis Is Nothing Then
                         Return 0
                     End If
                     Return _Import_Insectis.NumToWork
 
-                Case eImportTypes.Rest_Naturgucker
+                Case eImportTypes.REST_Naturgucker
                     If _Import_REST_Naturgucker Is Nothing Then
                         Return 0
                     End If
                     Return _Import_REST_Naturgucker.NumToWork
 
-                Case eImportTypes.Rest_Artenfinder
+                Case eImportTypes.REST_Artenfinder
                     If _Import_REST_Artenfinder Is Nothing Then
                         Return 0
                     End If
                     Return _Import_REST_Artenfinder.NumToWork
 
-                Case eImportTypes.Rest_werbeo
+                Case eImportTypes.REST_Werbeo
                     If _Import_REST_Werbeo Is Nothing Then
                         Return 0
                     End If
                     Return _Import_REST_Werbeo.NumToWork
 
-                Case eImportTypes.Rest_InSax
+                Case eImportTypes.REST_InSax
                     If _Import_REST_InSax Is Nothing Then
                         Return 0
                     End If
                     Return _Import_REST_InSax.NumToWork
 
-                Case eImportTypes.Cloud
+                Case eImportTypes.MBCS_Cloud
                     If _Import_Cloud Is Nothing Then
                         Return 0
                     End If
                     Return _Import_Cloud.NumToWork
 
 
-                Case eImportTypes.WinART_Observations, eImportTypes.Rest_Ornitho
+                Case eImportTypes.WinArt, eImportTypes.REST_Ornitho
                     If _Import_REST_Ornitho Is Nothing Then
                         Return 0
                     End If
@@ -764,7 +764,7 @@ Partial Public Class clsImport
                     End If
                     Return _Import_Table.NumToWork
 
-                Case eImportTypes.Files_Observations
+                Case eImportTypes.FILE_Beobachtungen
                     If _Import_File_Beobachtungen Is Nothing Then
                         Return 0
                     End If
@@ -793,51 +793,51 @@ Partial Public Class clsImport
             ' has no case. Types that share an importer report the same count.
             Select Case Type
 
-                Case eImportTypes.Files_Biofliege
+                Case eImportTypes.Biofliege
                     If _Import_Biofliege Is Nothing Then
                         Return 0
                     End If
                     Return _Import_Biofliege.NumWorkDone
 
 
-                Case eImportTypes.Files_FFH_Monitoring_MDB
+                Case eImportTypes.FFH_Monitoring_MDB
                     If _Import_FFH_Monitoring_MDB Is Nothing Then
                         Return 0
                     End If
                     Return _Import_FFH_Monitoring_MDB.NumWorkDone
 
 
-                Case eImportTypes.Files_FlorWin
+                Case eImportTypes.XML_FlorWin
                     If _Import_FlorWin Is Nothing Then
                         Return 0
                     End If
                     Return _Import_FlorWin.NumWorkDone
 
-                Case clsEnums.eImportTypes.FFH_Monitoring
+                Case clsEnums.eImportTypes.XML_FFH_Monitoring
                     If _Import_FFH_Monitoring Is Nothing Then
                         Return 0
                     End If
                     Return _Import_FFH_Monitoring.NumWorkDone
 
-                Case eImportTypes.Files_MBFiles
+                Case eImportTypes.MBFiles
                     If _Import_MBFiles Is Nothing Then
                         Return 0
                     End If
                     Return _Import_MBFiles.NumWorkDone
 
-                Case eImportTypes.Files_Shape_Locations
+                Case eImportTypes.Shape_Orte
                     If _Import_Shape_Orte Is Nothing Then
                         Return 0
                     End If
                     Return _Import_Shape_Orte.NumWorkDone
 
-                Case eImportTypes.Files_FloraMV
+                Case eImportTypes.XML_FloraMV
                     If _Import_FloraMV Is Nothing Then
                         Return 0
                     End If
                     Return _Import_FloraMV.NumWorkDone
 
-                Case eImportTypes.Files_Excel_Orte
+                Case eImportTypes.Excel_Orte
                     If _Import_Excel_Orte Is Nothing Then
                         Return 0
                     End If
@@ -845,7 +845,7 @@ Partial Public Class clsImport
 
                 ' This case and the next one read the same importer. They are handled
                 ' separately but return identical values.
-                Case eImportTypes.Files_Excel_Beobachtungen
+                Case eImportTypes.Excel_Beobachtungen
                     If _Import_Excel_Beobachtungen Is Nothing Then
                         Return 0
                     End If
@@ -857,67 +857,67 @@ Partial Public Class clsImport
                     End If
                     Return _Import_Excel_Beobachtungen.NumWorkDone
 
-                Case eImportTypes.Files_Fischartenkataster
+                Case eImportTypes.FischartenKataster
                     If _Import_FischartenKataster Is Nothing Then
                         Return 0
                     End If
                     Return _Import_FischartenKataster.NumWorkDone
 
-                Case eImportTypes.Files_Excel_BatBase
+                Case eImportTypes.Excel_BatBase
                     If _Import_Excel_BatBase Is Nothing Then
                         Return 0
                     End If
                     Return _Import_Excel_BatBase.NumWorkDone
 
-                Case eImportTypes.Files_Images
+                Case eImportTypes.Images
                     If _Import_Images Is Nothing Then
                         Return 0
                     End If
                     Return _Import_Images.NumWorkDone
 
-                Case eImportTypes.XML_Reference
+                Case eImportTypes.MBREF_Referenzlistenupdate
                     If _Import_MBRef Is Nothing Then
                         Return 0
                     End If
                     Return _Import_MBRef.NumWorkDone
 
-                Case eImportTypes.Files_WinArt
+                Case eImportTypes.WinArt
                     If _Import_WinArt Is Nothing Then
                         Return 0
                     End If
                     Return _Import_WinArt.NumWorkDone
 
-                Case eImportTypes.Files_Insectis
+                Case eImportTypes.Insectis
                     If _Import_Insectis Is Nothing Then
                         Return 0
                     End If
                     Return _Import_Insectis.NumWorkDone
 
-                Case eImportTypes.Rest_Naturgucker
+                Case eImportTypes.REST_Naturgucker
                     If _Import_REST_Naturgucker Is Nothing Then
                         Return 0
                     End If
                     Return _Import_REST_Naturgucker.NumWorkDone
 
-                Case eImportTypes.Rest_Artenfinder
+                Case eImportTypes.REST_Artenfinder
                     If _Import_REST_Artenfinder Is Nothing Then
                         Return 0
                     End If
                     Return _Import_REST_Artenfinder.NumWorkDone
 
-                Case eImportTypes.Rest_werbeo
+                Case eImportTypes.REST_Werbeo
                     If _Import_REST_Werbeo Is Nothing Then
                         Return 0
                     End If
                     Return _Import_REST_Werbeo.NumWorkDone
 
-                Case eImportTypes.Rest_InSax
+                Case eImportTypes.REST_InSax
                     If _Import_REST_InSax Is Nothing Then
                         Return 0
                     End If
                     Return _Import_REST_InSax.NumWorkDone
 
-                Case eImportTypes.WinART_Observations, eImportTypes.Rest_Ornitho
+                Case eImportTypes.WinArt, eImportTypes.REST_Ornitho
                     If _Import_REST_Ornitho Is Nothing Then
                         Return 0
                     End If
@@ -929,7 +929,7 @@ Partial Public Class clsImport
                     End If
                     Return _Import_Table.NumWorkDone
 
-                Case eImportTypes.Files_Observations
+                Case eImportTypes.FILE_Beobachtungen
                     If _Import_File_Beobachtungen Is Nothing Then
                         Return 0
                     End If
@@ -937,7 +937,7 @@ Partial Public Class clsImport
 
                 ' The cloud importer's own NumWorkDone is not read here. The done count is
                 ' summed from its table counters instead.
-                Case eImportTypes.Cloud
+                Case eImportTypes.MBCS_Cloud
                     If _Import_Cloud Is Nothing Then
                         Return 0
                     End If

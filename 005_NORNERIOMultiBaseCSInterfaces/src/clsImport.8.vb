@@ -21,7 +21,7 @@ Partial Public Class clsImport
 
         Select Case Type
 
-            Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.Files_MBCPLs
+            Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.MBCS_Datenkonverter
 
                 Return False
 
@@ -54,7 +54,7 @@ Partial Public Class clsImport
 
             Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.Biofliege
 
-                Dim ass As New Assistents.frmAssiImportBiofliege(Application)
+                Dim ass As New Assistents.DevEx.frmAssiImportBiofliege(Application)
                 With ass
                     If .ShowDialog(Application.System.MainWindow) = DialogResult.OK Then
 
@@ -72,9 +72,9 @@ Partial Public Class clsImport
                 End With
 
 
-            Case BaseClasses.clsEnums.eImportTypes.Table
+            Case BaseClasses.clsEnums.eImportTypes.Tables
 
-                Dim ass As New Assistents.frmAssiImportTable(Application)
+                Dim ass As New Assistents.DevEx.frmAssiImportTable(Application)
                 With ass
                     ' The table type is handed to the dialog before it is shown.
                     .Type = Properties_Import_Table.Table_Type
@@ -92,7 +92,7 @@ Partial Public Class clsImport
 
                 End With
 
-            Case BaseClasses.clsEnums.eImportTypes.File_Beobachtungen
+            Case BaseClasses.clsEnums.eImportTypes.FILE_Beobachtungen
 
                 Dim ass As New Assistents.frmAssiImportFileBeobachtungen(Application)
                 With ass
@@ -137,7 +137,7 @@ Partial Public Class clsImport
                 End With
 
 
-            Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.Fischartenkataster
+            Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.FischartenKataster
 
                 Dim ass As New Assistents.frmAssiImportFischartenkataster(Application)
                 With ass
@@ -169,14 +169,14 @@ Partial Public Class clsImport
                 End With
 
 
-            Case BaseClasses.clsEnums.eImportTypes.MBCE_MultiBaseCS_Dataset, BaseClasses.clsEnums.eImportTypes.Files_MBCPL_Wizzard, BaseClasses.clsEnums.eImportTypes.MBCE_MultiBaseCS_DB_To_Collection, BaseClasses.clsEnums.eImportTypes.MBCE_MultiBaseCS
+            Case BaseClasses.clsEnums.eImportTypes.MBCS_Online, BaseClasses.clsEnums.eImportTypes.MBCS_Files, BaseClasses.clsEnums.eImportTypes.MBCS_UDL, BaseClasses.clsEnums.eImportTypes.MBCS_File
 
                 ' Only the dataset and plain database variants open their source through
                 ' SetImportDataBase first. The collection and MBCPL wizard variants go straight to
                 ' the dialog. A False result cancels before the dialog is built.
                 Select Case Type
 
-                    Case BaseClasses.clsEnums.eImportTypes.MBCE_MultiBaseCS_Dataset
+                    Case BaseClasses.clsEnums.eImportTypes.MBCS_Online
 
                         If Not Application.NetObjects.Functions.SetImportDataBase(Application, FileName, Properties_Import_MBCS_MultiBaseCS.ImportMBCEAsDataset, Properties_Import_MBCS_MultiBaseCS.DataBase, Properties_Import_MBCS_MultiBaseCS.Dataset, True, "") Then
                             Application.BusyEnd("Import")
@@ -184,7 +184,7 @@ Partial Public Class clsImport
                         End If
 
 
-                    Case BaseClasses.clsEnums.eImportTypes.MBCE_MultiBaseCS
+                    Case BaseClasses.clsEnums.eImportTypes.MBCS_File
 
                         ' The plain variant always passes False for the dataset flag. The dataset
                         ' variant passes ImportMBCEAsDataset instead.
@@ -197,7 +197,7 @@ Partial Public Class clsImport
 
                 ' Kept in a member rather than a local, so the dialog stays reachable after this
                 ' method returns.
-                _Assi_ImportMBCS = New Assistents.frmAssiImportMBCS(Application)
+                _Assi_ImportMBCS = New Assistents.DevEx.frmAssiImportMBCS(Application)
                 With _Assi_ImportMBCS
                     Select Case Application.Database.DBMS
                         Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
@@ -210,11 +210,11 @@ Partial Public Class clsImport
 
                     Select Case Type
 
-                        Case BaseClasses.clsEnums.eImportTypes.MBCE_MultiBaseCS_DB_To_Collection
-                            .ImportModus = Assistents.frmAssiImportMBCS.eMBCEImportModus.Import_DB_To_Collection
+                        Case BaseClasses.clsEnums.eImportTypes.MBCS_UDL
+                            .ImportModus = Assistents.DevEx.frmAssiImportMBCS.eMBCEImportModus.DataBase
 
-                        Case BaseClasses.clsEnums.eImportTypes.Files_MBCPL_Wizzard
-                            .ImportModus = Assistents.frmAssiImportMBCS.eMBCEImportModus.Import_MBCPLFiles
+                        Case BaseClasses.clsEnums.eImportTypes.MBCS_Files
+                            .ImportModus = Assistents.DevEx.frmAssiImportMBCS.eMBCEImportModus.Files
 
                             ' FileNames must already be filled before this point. The dialog gets
                             ' a new list built from it.
@@ -227,10 +227,10 @@ Partial Public Class clsImport
                         Case Else
 
                             If Properties_Import_MBCS_MultiBaseCS.DataBase IsNot Nothing Then
-                                .ImportModus = Assistents.frmAssiImportMBCS.eMBCEImportModus.Import_DB_To_DB
+                                .ImportModus = Assistents.DevEx.frmAssiImportMBCS.eMBCEImportModus.DataBase
                                 .DataBase = Properties_Import_MBCS_MultiBaseCS.DataBase
                             Else
-                                .ImportModus = Assistents.frmAssiImportMBCS.eMBCEImportModus.Import_Dataset_To_DB
+                                .ImportModus = Assistents.DevEx.frmAssiImportMBCS.eMBCEImportModus.Dataset
                                 .Dataset = Properties_Import_MBCS_MultiBaseCS.Dataset
                             End If
 
@@ -309,7 +309,7 @@ Partial Public Class clsImport
 
             Case BaseClasses.clsEnums.eImportTypes.Images
 
-                Dim ass As New Assistents.frmAssiImportImages(Application)
+                Dim ass As New Assistents.DevEx.frmAssiImportImages(Application)
                 With ass
                     If .ShowDialog(Application.System.MainWindow) = DialogResult.OK Then
 
@@ -412,9 +412,9 @@ Partial Public Class clsImport
 
                 End With
 
-            Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.Naturgucker
+            Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.REST_Naturgucker
 
-                Dim ass As New Assistents.frmAssiImportNaturgucker(Application)
+                Dim ass As New Assistents.DevEx.frmAssiImportNaturgucker(Application)
                 With ass
                     If .ShowDialog(Application.System.MainWindow) = DialogResult.OK Then
 
@@ -443,9 +443,9 @@ Partial Public Class clsImport
 
                 End With
 
-            Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.Artenfinder
+            Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.REST_Artenfinder
 
-                Dim ass As New Assistents.frmAssiImportArtenfinder(Application)
+                Dim ass As New Assistents.DevEx.frmAssiImportArtenfinder(Application)
                 With ass
                     If .ShowDialog(Application.System.MainWindow) = DialogResult.OK Then
 
@@ -474,9 +474,9 @@ Partial Public Class clsImport
                 End With
 
 
-            Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.Werbeo
+            Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.REST_Werbeo
 
-                Dim ass As New Assistents.frmAssiImportWerbeo(Application)
+                Dim ass As New Assistents.DevEx.frmAssiImportWerbeo(Application)
                 With ass
                     If .ShowDialog(Application.System.MainWindow) = DialogResult.OK Then
 
@@ -508,9 +508,9 @@ Partial Public Class clsImport
                 End With
 
 
-            Case BaseClasses.clsEnums.eImportTypes.InSax
+            Case BaseClasses.clsEnums.eImportTypes.REST_InSax
 
-                Dim ass As New Assistents.frmAssiImportInSax(Application)
+                Dim ass As New Assistents.DevEx.frmAssiImportInSax(Application)
                 With ass
                     If .ShowDialog(Application.System.MainWindow) = DialogResult.OK Then
 
@@ -533,9 +533,9 @@ Partial Public Class clsImport
 
                 End With
 
-            Case BaseClasses.clsEnums.eImportTypes.Cloud
+            Case BaseClasses.clsEnums.eImportTypes.MBCS_Cloud
 
-                Dim ass As New Assistents.frmAssiImportCloud(Application)
+                Dim ass As New Assistents.DevEx.frmAssiImportCloud(Application)
                 With ass
                     If .ShowDialog(Application.System.MainWindow) = DialogResult.OK Then
 
@@ -566,16 +566,16 @@ Partial Public Class clsImport
 
                 End With
 
-            Case BaseClasses.clsEnums.eImportTypes.Ornitho, BaseClasses.clsEnums.eImportTypes.Ornitho_Event
+            Case BaseClasses.clsEnums.eImportTypes.REST_Ornitho, BaseClasses.clsEnums.eImportTypes.XML_Ornitho
 
-                Dim ass As New Assistents.frmAssiImportOrnitho(Application)
+                Dim ass As New Assistents.DevEx.frmAssiImportOrnitho(Application)
 
                 ' Modus must be set before ShowDialog so the dialog opens in event or server mode.
                 Select Case Type
-                    Case BaseClasses.clsEnums.eImportTypes.Ornitho_Event
-                        ass.Modus = BaseClasses.clsEnums.eImport_Ornitho_Modus.Event
-                    Case BaseClasses.clsEnums.eImportTypes.Ornitho
-                        ass.Modus = BaseClasses.clsEnums.eImport_Ornitho_Modus.Server
+                    Case BaseClasses.clsEnums.eImportTypes.XML_Ornitho
+                        ass.Modus = BaseClasses.clsEnums.eImport_Ornitho_Modus.XMLDatei
+                    Case BaseClasses.clsEnums.eImportTypes.REST_Ornitho
+                        ass.Modus = BaseClasses.clsEnums.eImport_Ornitho_Modus.Webservice
                 End Select
 
 
@@ -606,30 +606,30 @@ Partial Public Class clsImport
 
                 End With
 
-            Case BaseClasses.clsEnums.eImportTypes.Files_MBCPL
+            ' set aside: eImportTypes declares no such member: Case BaseClasses.clsEnums.eImportTypes.Files_MBCPL
 
-                Return False
+                ' set aside: eImportTypes declares no such member: Return False
 
             ' The following types show no dialog here and drop through to Return True.
-            Case BaseClasses.clsEnums.eImportTypes.Files_SICPL
+            ' set aside: eImportTypes declares no such member: Case BaseClasses.clsEnums.eImportTypes.Files_SICPL
 
-            Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.Observado
+            ' set aside: eImportTypes declares no such member: Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.Observado
 
-            Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.FINA
+            ' set aside: eImportTypes declares no such member: Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.FINA
 
-            Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.Access
+            Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.MDB_Beobachtungen
 
-            Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.HTML
+            ' set aside: eImportTypes declares no such member: Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.HTML
 
-            Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.Excel
+            Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.Excel_Beobachtungen
 
-            Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.SQLServer
+            ' set aside: eImportTypes declares no such member: Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.SQLServer
 
-            Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.SQLite
+            ' set aside: eImportTypes declares no such member: Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.SQLite
 
-            Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.NextMBCS
+            ' set aside: eImportTypes declares no such member: Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.NextMBCS
 
-            Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.OSM
+            ' set aside: eImportTypes declares no such member: Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.OSM
 
         End Select
 

@@ -404,7 +404,7 @@ Public Class clsMap
 
                 Return True
 
-            ElseIf TypeOf Geometry Is DotSpatial.Topology.Point Or TypeOf Geometry Is MultiPoint Then
+            ElseIf TypeOf Geometry Is NetTopologySuite.Geometries.Point Or TypeOf Geometry Is MultiPoint Then
                 ' Points use FillColor and LineWidth only. LineColor and PercentTransparent are
                 ' not used for points, and PercentTransparent is not used for lines.
                 Dim LineGeom As New clsGeometry(Geometry, _Coords.PROJ4String, IsZoomTo)
@@ -435,7 +435,7 @@ Public Class clsMap
 
             If MW4GeometrieString.Trim = "" Then Return False
 
-            Dim Geom As Geometry = clsFunctions.MapWindow4String2Geometry(MW4GeometrieString)
+            Dim Geom As Geometry = NORNERIO.Standard.GIS.clsFunctions.MapWindow4String2Geometry(MW4GeometrieString)
             If Geom Is Nothing Then Return False
 
             Return AddGeometrie(Geom, EPSG, FillColor, LineColor, LineWidth, PercentTransparent, IsZoomTo)
@@ -453,7 +453,7 @@ Public Class clsMap
             ' convention.
             If X = 0 And Y = 0 Then Return False
 
-            Dim Geom As Geometry = New DotSpatial.Topology.Point(X, Y)
+            Dim Geom As Geometry = New NetTopologySuite.Geometries.Point(X, Y)
 
             Return AddGeometrie(Geom, EPSG, FillColor, LineColor, LineWidth, PercentTransparent, IsZoomTo)
         Catch ex As Exception
@@ -508,7 +508,7 @@ Public Class clsMap
         Dim OK As DialogResult = DialogResult.Cancel
         Dim RasterItem As clsRasterItem = Nothing
 
-        Dim Options As New NORNERIO.MultiBaseCS.Options.clsOptionen(Me._App)
+        Dim Options As New NORNERIO.MultiBaseCS.BaseClasses.clsOptionen(Me._App)
 
         Try
             _App.ClearErrorInfos()
@@ -863,7 +863,7 @@ Public Class clsMap
         Dim Fundpunkt As clsFundpunkt = Nothing
         Dim OK As DialogResult = DialogResult.Cancel
         Dim RasterItem As clsRasterItem = Nothing
-        Dim Options As New NORNERIO.MultiBaseCS.Options.clsOptionen(Me._App)
+        Dim Options As New NORNERIO.MultiBaseCS.BaseClasses.clsOptionen(Me._App)
 
         Try
             _UserGeometries.Clear()
@@ -1204,18 +1204,18 @@ Public Class clsMap
         Dim Lastrun As String
         Dim strSqL As String = ""
 
-        Dim Options As New NORNERIO.MultiBaseCS.Options.clsOptionen(Me._App)
+        Dim Options As New NORNERIO.MultiBaseCS.BaseClasses.clsOptionen(Me._App)
 
         Try
-            If Me.Application.Map.GMap_CacheServerConnectionString.Trim = "" And Me.Application.Map.GMap_LocalCacheFile.Trim = "" Then Return False
+            If Me.Application.Parameter.ConnectionStringWebTileServer.Value.Trim = "" And Me.Application.Parameter.WebTileFileCache.Value.Trim = "" Then Return False
 
-            If Me.Application.Map.GMap_CacheServerConnectionString.Trim <> "" Then
+            If Me.Application.Parameter.ConnectionStringWebTileServer.Value.Trim <> "" Then
                 oleConn = New OleDb.OleDbConnection
                 ' SQLOLEDB takes Integrated Security=SSPI, so a SqlClient-style "True" in the
                 ' stored string is rewritten before opening.
                 oleConn.ConnectionString = "Provider=SQLOLEDB.1;" & _
                                            "Persist Security Info=False;" & _
-                                           Me.Application.Map.GMap_CacheServerConnectionString.Replace("Integrated Security=True", "Integrated Security=SSPI")
+                                           Me.Application.Parameter.ConnectionStringWebTileServer.Value.Replace("Integrated Security=True", "Integrated Security=SSPI")
 
                 oleConn.Open()
             End If
@@ -1326,9 +1326,9 @@ Public Class clsMap
                 ' The file name is appended without a separator, so GMap_LocalCacheFile must end
                 ' in one: "...\Cache\" becomes "...\Cache\TileDBv5\en\Data.gmdb". A missing file
                 ' returns False.
-                If System.IO.File.Exists(Me.Application.Map.GMap_LocalCacheFile & "TileDBv5\en\Data.gmdb") = False Then Return False
+                If System.IO.File.Exists(Me.Application.Parameter.WebTileFileCache.Value & "TileDBv5\en\Data.gmdb") = False Then Return False
 
-                sqLiteConn = Me._App.NetObjects.Access.ConnectDatabase(Me.Application.Map.GMap_LocalCacheFile & "TileDBv5\en\Data.gmdb", "", True, False)
+                sqLiteConn = Me._App.NetObjects.Access.ConnectDatabase(Me.Application.Parameter.WebTileFileCache.Value & "TileDBv5\en\Data.gmdb", "", True, False)
 
                 sqLiteConn.Open()
 

@@ -26,7 +26,7 @@ Partial Public Class frmMap
         Set(ByVal Value As NORNERIO.MultiBaseCS.BaseClasses.clsApplication)
             _App = Value
             KryptonManager = _App.System.KryptonManager
-            _Optionen = New NORNERIO.MultiBaseCS.Options.clsOptionen(_App)
+            _Optionen = New NORNERIO.MultiBaseCS.BaseClasses.clsOptionen(_App)
             OverViewMap.Application = _App
         End Set
         Get

@@ -28,7 +28,6 @@ Partial Public Class frmMap
 
 #Region "Privat"
 
-   Dim _frmWait As New Standard.frmWait
    Dim _MagicMaps As New NORNERIO.Standard.TourExplorer.clsTourExplorer
    Dim _MapModus As clsMap.eMapModus = clsMap.eMapModus.Map
    Dim _MapFunction As clsMap.eMapFunction = clsMap.eMapFunction.Pan
@@ -107,7 +106,7 @@ Partial Public Class frmMap
                Else
                   ' CoordSys is a shared application object, so its PROJ4String is set just before
                   ' the comparison.
-                  _App.NetObjects.CoordSys.PROJ4String = Geometry.PROJ4
+                  _App.NetObjects.CoordSys.FromPROJ4String(Geometry.PROJ4)
                   If _App.NetObjects.CoordSys.IsEqual(_Geom_PROJ4) = False Then
                      _App.NetObjects.Projection.ProjectGeometry(Geometry.Geometry, Geometry.PROJ4, _Geom_PROJ4)
                      ' The item's PROJ4 now matches its reprojected shape. This also changes the
@@ -149,19 +148,19 @@ Partial Public Class frmMap
                ' widens _Geom_ZoomExtent_All.
                If Geometry.IsZoomTo Then
                   If _Geom_ZoomExtent Is Nothing Then
-                     _Geom_ZoomExtent = New Extent(Geometry.Geometry.Envelope)
+                     _Geom_ZoomExtent = New Extent(Geometry.Geometry.EnvelopeInternal)
                   Else
                      ExpandExtent(_Geom_ZoomExtent, Geometry.Geometry)
                   End If
                End If
 
                If _Geom_ZoomExtent_All Is Nothing Then
-                  _Geom_ZoomExtent_All = New Extent(Geometry.Geometry.Envelope)
+                  _Geom_ZoomExtent_All = New Extent(Geometry.Geometry.EnvelopeInternal)
                Else
                   ExpandExtent(_Geom_ZoomExtent_All, Geometry.Geometry)
                End If
 
-               Dim p As DotSpatial.Topology.Coordinate
+               Dim p As NetTopologySuite.Geometries.Coordinate
                p = FunctionNeu.GetCenterPoint(Geometry.Geometry)
 
                ' The centre marker is red and its outline is three units wider than the line, so a
@@ -173,7 +172,7 @@ Partial Public Class frmMap
                   .SetOutline(Color.Red, Geometry.LineWidth + 3)
                End With
 
-               Dim CenterFeature As IFeature = _Layer_Polygons_Points.DataSet.AddFeature(New DotSpatial.Topology.Point(p.X, p.Y))
+               Dim CenterFeature As IFeature = _Layer_Polygons_Points.DataSet.AddFeature(New NetTopologySuite.Geometries.Point(p.X, p.Y))
                _Layer_Polygons_Points.SetShapeSymbolizer(_Layer_Polygons_Points.DataSet.NumRows - 1, oPointSymbolizer)
             Next
 
@@ -204,7 +203,7 @@ Partial Public Class frmMap
                   _FeatureSet_PolyLines.ProjectionString = _Geom_PROJ4
                   _FeatureSet_PolyLine_Points.ProjectionString = _Geom_PROJ4
                Else
-                  _App.NetObjects.CoordSys.PROJ4String = Geometry.PROJ4
+                  _App.NetObjects.CoordSys.FromPROJ4String(Geometry.PROJ4)
                   If _App.NetObjects.CoordSys.IsEqual(_Geom_PROJ4) = False Then
                      _App.NetObjects.Projection.ProjectGeometry(Geometry.Geometry, Geometry.PROJ4, _Geom_PROJ4)
                      Geometry.PROJ4 = _Geom_PROJ4
@@ -223,19 +222,19 @@ Partial Public Class frmMap
 
                If Geometry.IsZoomTo Then
                   If _Geom_ZoomExtent Is Nothing Then
-                     _Geom_ZoomExtent = New Extent(Geometry.Geometry.Envelope)
+                     _Geom_ZoomExtent = New Extent(Geometry.Geometry.EnvelopeInternal)
                   Else
                      ExpandExtent(_Geom_ZoomExtent, Geometry.Geometry)
                   End If
                End If
 
                If _Geom_ZoomExtent_All Is Nothing Then
-                  _Geom_ZoomExtent_All = New Extent(Geometry.Geometry.Envelope)
+                  _Geom_ZoomExtent_All = New Extent(Geometry.Geometry.EnvelopeInternal)
                Else
                   ExpandExtent(_Geom_ZoomExtent_All, Geometry.Geometry)
                End If
 
-               Dim p As DotSpatial.Topology.Coordinate
+               Dim p As NetTopologySuite.Geometries.Coordinate
                p = FunctionNeu.GetCenterPoint(Geometry.Geometry)
 
                Dim oPointSymbolizer As New DotSpatial.Symbology.PointSymbolizer
@@ -245,7 +244,7 @@ Partial Public Class frmMap
                   .SetOutline(Color.Red, Geometry.LineWidth + 3)
                End With
 
-               Dim PointFeature As IFeature = _Layer_PolyLines_Points.DataSet.AddFeature(New DotSpatial.Topology.Point(p.X, p.Y))
+               Dim PointFeature As IFeature = _Layer_PolyLines_Points.DataSet.AddFeature(New NetTopologySuite.Geometries.Point(p.X, p.Y))
                _Layer_PolyLines_Points.SetShapeSymbolizer(_Layer_PolyLines_Points.DataSet.NumRows - 1, oPointSymbolizer)
             Next
 
@@ -273,7 +272,7 @@ Partial Public Class frmMap
                   _Geom_PROJ4 = Geometry.PROJ4
                   _FeatureSet_Points.ProjectionString = Geometry.PROJ4
                Else
-                  _App.NetObjects.CoordSys.PROJ4String = Geometry.PROJ4
+                  _App.NetObjects.CoordSys.FromPROJ4String(Geometry.PROJ4)
                   If _App.NetObjects.CoordSys.IsEqual(_Geom_PROJ4) = False Then
                      _App.NetObjects.Projection.ProjectGeometry(Geometry.Geometry, Geometry.PROJ4, _Geom_PROJ4)
                      Geometry.PROJ4 = _Geom_PROJ4
@@ -289,14 +288,14 @@ Partial Public Class frmMap
 
                If Geometry.IsZoomTo Then
                   If _Geom_ZoomExtent Is Nothing Then
-                     _Geom_ZoomExtent = New Extent(Geometry.Geometry.Envelope)
+                     _Geom_ZoomExtent = New Extent(Geometry.Geometry.EnvelopeInternal)
                   Else
                      ExpandExtent(_Geom_ZoomExtent, Geometry.Geometry)
                   End If
                End If
 
                If _Geom_ZoomExtent_All Is Nothing Then
-                  _Geom_ZoomExtent_All = New Extent(Geometry.Geometry.Envelope)
+                  _Geom_ZoomExtent_All = New Extent(Geometry.Geometry.EnvelopeInternal)
                Else
                   ExpandExtent(_Geom_ZoomExtent_All, Geometry.Geometry)
                End If
@@ -332,14 +331,14 @@ Partial Public Class frmMap
          Dim _compare As Boolean = True
          Dim _Geom As Geometry
 
-         _App.NetObjects.CoordSys.PROJ4String = _MapPROJ4
+         _App.NetObjects.CoordSys.FromPROJ4String(_MapPROJ4)
          If _App.NetObjects.CoordSys.EPSG <> 4326 Then _compare = True
 
          If _FeatureSet_User_Points.Features.Count > 0 Then
             For Each _Feature As Feature In _FeatureSet_User_Points.Features
 
-               _wkt = clsFunctions.GeometryToString(_Feature.BasicGeometry)
-               _Geom = clsFunctions.StringToGeometry(_wkt)
+               _wkt = NORNERIO.Standard.GIS.clsFunctions.GeometryToString(_Feature.BasicGeometry)
+               _Geom = NORNERIO.Standard.GIS.clsFunctions.StringToGeometry(_wkt)
 
                ' A geometry whose reprojection fails is left out, so the list can be shorter than
                ' UserGeometrieCount.
@@ -356,8 +355,8 @@ Partial Public Class frmMap
          If _FeatureSet_User_Lines.Features.Count > 0 Then
             For Each _Feature As Feature In _FeatureSet_User_Lines.Features
 
-               _wkt = clsFunctions.GeometryToString(_Feature.BasicGeometry)
-               _Geom = clsFunctions.StringToGeometry(_wkt)
+               _wkt = NORNERIO.Standard.GIS.clsFunctions.GeometryToString(_Feature.BasicGeometry)
+               _Geom = NORNERIO.Standard.GIS.clsFunctions.StringToGeometry(_wkt)
 
                If _compare Then
                   If _App.NetObjects.Projection.ProjectGeometry(_Geom, _MapPROJ4, _WGSPROJ4) Then
@@ -372,8 +371,8 @@ Partial Public Class frmMap
          If _FeatureSet_User_Polygons.Features.Count > 0 Then
             For Each _Feature As Feature In _FeatureSet_User_Polygons.Features
 
-               _wkt = clsFunctions.GeometryToString(_Feature.BasicGeometry)
-               _Geom = clsFunctions.StringToGeometry(_wkt)
+               _wkt = NORNERIO.Standard.GIS.clsFunctions.GeometryToString(_Feature.BasicGeometry)
+               _Geom = NORNERIO.Standard.GIS.clsFunctions.StringToGeometry(_wkt)
 
                If _compare Then
                   If _App.NetObjects.Projection.ProjectGeometry(_Geom, _MapPROJ4, _WGSPROJ4) Then
@@ -453,7 +452,7 @@ Partial Public Class frmMap
          _App = Application
          _MapControlModus = MapControlModus
          KryptonManager = _App.System.KryptonManager
-         _Optionen = New Options.clsOptionen(_App)
+         _Optionen = New NORNERIO.MultiBaseCS.BaseClasses.clsOptionen(_App)
 
          OverViewMap.Application = _App
 
@@ -589,7 +588,7 @@ Partial Public Class frmMap
    ''' <summary>
    ''' This disposes the owned frmPMF window and hides the wait window.
    ''' </summary>
-   Public Sub Dispose()
+   Public Overloads Sub Dispose()
 
       If _frmPMF IsNot Nothing Then
          _frmPMF.Dispose()

@@ -12,7 +12,7 @@ Partial Public Class frmMap
         Try
 
             ' Ziel KBS setzen
-            _App.NetObjects.CoordSys.PROJ4String = _MapPROJ4
+            _App.NetObjects.CoordSys.FromPROJ4String(_MapPROJ4)
 
             ' Ziel ProjectionInfo erzeugen
             Dim pgDestination As DotSpatial.Projections.ProjectionInfo = DotSpatial.Projections.ProjectionInfo.FromProj4String(_MapPROJ4)
@@ -123,7 +123,7 @@ Partial Public Class frmMap
             _Fundpunkt = New BaseClasses.clsFundpunkt
             _Fundpunkt.SetNewFundpunkt(x, y, PROJ4)
 
-            Dim myFeature As DotSpatial.Data.IFeature = New DotSpatial.Data.Feature(New DotSpatial.Topology.Coordinate(x, y))
+            Dim myFeature As DotSpatial.Data.IFeature = New DotSpatial.Data.Feature(New NetTopologySuite.Geometries.Coordinate(x, y))
             _FeatureSet_Fundpunkt.Features.Clear()
             _FeatureSet_Fundpunkt.Features.Add(myFeature)
             ' Stored in the point's own system, so ReprojectMapObjects moves it when the next map
@@ -202,14 +202,14 @@ Partial Public Class frmMap
     ''' with an envelope from -2 to 5 becomes -2, and MaxX 10 stays.
     ''' </summary>
     Private Sub ExpandExtent(ByRef Extent As DotSpatial.Data.Extent, _
-                             ByVal Geometry As DotSpatial.Topology.Geometry)
+                             ByVal Geometry As NetTopologySuite.Geometries.Geometry)
 
         Try
 
-            If Geometry.Envelope.Minimum.X < Extent.MinX Then Extent.MinX = Geometry.Envelope.Minimum.X
-            If Geometry.Envelope.Minimum.Y < Extent.MinY Then Extent.MinY = Geometry.Envelope.Minimum.Y
-            If Geometry.Envelope.Maximum.X > Extent.MaxX Then Extent.MaxX = Geometry.Envelope.Maximum.X
-            If Geometry.Envelope.Maximum.Y > Extent.MaxY Then Extent.MaxY = Geometry.Envelope.Maximum.Y
+            If Geometry.EnvelopeInternal.MinX < Extent.MinX Then Extent.MinX = Geometry.EnvelopeInternal.MinX
+            If Geometry.EnvelopeInternal.MinY < Extent.MinY Then Extent.MinY = Geometry.EnvelopeInternal.MinY
+            If Geometry.EnvelopeInternal.MaxX > Extent.MaxX Then Extent.MaxX = Geometry.EnvelopeInternal.MaxX
+            If Geometry.EnvelopeInternal.MaxY > Extent.MaxY Then Extent.MaxY = Geometry.EnvelopeInternal.MaxY
 
         Catch ex As Exception
         End Try
@@ -261,7 +261,7 @@ Partial Public Class frmMap
                         .InfoText = "Lade Karte ..."
                         ' Centers the wait window over this form, e.g. Width 800 and wait width
                         ' 200 give an X offset of 300.
-                        .Location = New Point(Location.X + (Width / 2 - _frmWait.Width / 2), Location.Y + (Height / 2 - _frmWait.Height / 2))
+                        .Location = New System.Drawing.Point(Location.X + (Width / 2 - _frmWait.Width / 2), Location.Y + (Height / 2 - _frmWait.Height / 2))
                     End With
                     _frmWait.Show(Me)
                     _frmWait.Refresh()
@@ -280,7 +280,7 @@ Partial Public Class frmMap
                     With _frmWait
                         .PictureStyle = NORNERIO.Standard.frmWait.ePictureStyle.Load
                         .InfoText = "Lade Karte ..."
-                        .Location = New Point(Location.X + (Width / 2 - _frmWait.Width / 2), Location.Y + (Height / 2 - _frmWait.Height / 2))
+                        .Location = New System.Drawing.Point(Location.X + (Width / 2 - _frmWait.Width / 2), Location.Y + (Height / 2 - _frmWait.Height / 2))
                     End With
                     _frmWait.Show(Me)
                     _frmWait.Refresh()
@@ -518,25 +518,25 @@ Partial Public Class frmMap
                 Case BaseClasses.clsEnums.eMapTypes.Images
                     ' The PROJ4 string is set before Name is read, so the name shows the current
                     ' map's system.
-                    _App.NetObjects.CoordSys.PROJ4String = _MapPROJ4
+                    _App.NetObjects.CoordSys.FromPROJ4String(_MapPROJ4)
                     stlReferenzsystem.Text = _App.NetObjects.CoordSys.Name
                     stlMap.Text = "Dateibasierte Karten"
                 Case BaseClasses.clsEnums.eMapTypes.PMF
-                    _App.NetObjects.CoordSys.PROJ4String = _MapPROJ4
+                    _App.NetObjects.CoordSys.FromPROJ4String(_MapPROJ4)
                     stlReferenzsystem.Text = _App.NetObjects.CoordSys.Name
                     stlMap.Text = _frmPMF.PMFFileBaseName
                 Case BaseClasses.clsEnums.eMapTypes.MagicMaps
-                    _App.NetObjects.CoordSys.PROJ4String = _MapPROJ4
+                    _App.NetObjects.CoordSys.FromPROJ4String(_MapPROJ4)
                     stlReferenzsystem.Text = _App.NetObjects.CoordSys.Name
                     stlMap.Text = "Tour-Explorer Karten"
                 Case BaseClasses.clsEnums.eMapTypes.WebMapServices
-                    _App.NetObjects.CoordSys.PROJ4String = _MapPROJ4
+                    _App.NetObjects.CoordSys.FromPROJ4String(_MapPROJ4)
                     stlReferenzsystem.Text = _App.NetObjects.CoordSys.Name
                     If Not _WMSService Is Nothing Then stlMap.Text = _WMSService.Titel
             End Select
 
             'Regionsicon im Übersichtskarten-Control neu zeichnen
-            Dim myGeometryCoordinate As DotSpatial.Topology.Coordinate = Me.Map.ViewExtents.Center
+            Dim myGeometryCoordinate As NetTopologySuite.Geometries.Coordinate = Me.Map.ViewExtents.Center
             Dim myRasterItem As NORNERIO.Standard.GIS.clsRasterItem
             ' A view center of exactly (0, 0) is treated as no map loaded, and the icon is left
             ' alone.
@@ -549,7 +549,7 @@ Partial Public Class frmMap
                 If Not myRasterItem Is Nothing Then
                     Me.OverViewMap.SetMapRegionIcon(myRasterItem)
                 Else
-                    Me.OverViewMap.SetMapRegionIcon(New DotSpatial.Topology.Point(myGeometryCoordinate), _MapPROJ4)
+                    Me.OverViewMap.SetMapRegionIcon(New NetTopologySuite.Geometries.Point(myGeometryCoordinate), _MapPROJ4)
                 End If
             End If
 
@@ -587,7 +587,7 @@ Partial Public Class frmMap
     ''' Zooms to a box centered on one point, sized from the saved or default half-widths in
     ''' degrees.
     ''' </summary>
-    Private Sub ZoomToPoint(ByVal Point As DotSpatial.Topology.Coordinate, _
+    Private Sub ZoomToPoint(ByVal Point As NetTopologySuite.Geometries.Coordinate, _
                             ByVal PROJ4 As String)
 
         Dim myExtentHalfX As Double

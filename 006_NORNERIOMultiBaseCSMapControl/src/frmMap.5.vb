@@ -49,7 +49,7 @@ Partial Public Class frmMap
             If _frmPMF.PMFFile = "" Then Return Nothing
 
             'Map-Image abrufen
-            clsFunctions.UpdateRectToMap(Extent, Map.Width, Map.Height)
+            NORNERIO.Standard.GIS.clsFunctions.UpdateRectToMap(Extent, Map.Width, Map.Height)
             _frmPMF.SetSize(Map.Width, Map.Height)
 
             If Not _frmPMF.SetArea(Extent, PROJ4) Then Return Nothing
@@ -82,7 +82,7 @@ Partial Public Class frmMap
             End If
 
             'Map-Image abrufen
-            clsFunctions.UpdateRectToMap(Extent, Map.Width, Map.Height)
+            NORNERIO.Standard.GIS.clsFunctions.UpdateRectToMap(Extent, Map.Width, Map.Height)
             ' Read on every call, so a changed option applies on the next redraw.
             _ImageCatalog.MaxImages = _Optionen.LocalizationSettings.Images_MaxLoadedImages
             _ImageCatalog.SetSize(Map.Width, Map.Height)
@@ -119,13 +119,13 @@ Partial Public Class frmMap
 
             ' The requested system is set before the comparison, so the extent is projected
             ' only when it differs from the map's zone system.
-            _App.NetObjects.CoordSys.PROJ4String = PROJ4
+            _App.NetObjects.CoordSys.FromPROJ4String(PROJ4)
             If Not _App.NetObjects.CoordSys.IsEqual(_MapPROJ4) Then
                 _App.NetObjects.Projection.ProjectPoint(Extent.MinX, Extent.MinY, PROJ4, _MapPROJ4)
                 _App.NetObjects.Projection.ProjectPoint(Extent.MaxX, Extent.MaxY, PROJ4, _MapPROJ4)
             End If
 
-            clsFunctions.UpdateRectToMap(Extent, Map.Width, Map.Height)
+            NORNERIO.Standard.GIS.clsFunctions.UpdateRectToMap(Extent, Map.Width, Map.Height)
 
             _MagicMaps.SetSize(Map.Width, Map.Height)
 
@@ -184,7 +184,7 @@ Partial Public Class frmMap
                     Else
                         ' When no raster item covers the centre, the icon marks the centre
                         ' point itself in the map's system.
-                        OverViewMap.SetMapRegionIcon(New DotSpatial.Topology.Point(Map.ViewExtents.Center), _MapPROJ4)
+                        OverViewMap.SetMapRegionIcon(New NetTopologySuite.Geometries.Point(Map.ViewExtents.Center), _MapPROJ4)
                     End If
                 End If
             End With

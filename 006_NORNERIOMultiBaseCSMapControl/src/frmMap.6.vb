@@ -498,7 +498,7 @@ Partial Public Class frmMap
     Private Sub OverViewMap_RasterItemDoubleClick(ByVal RasterItem As clsRasterItem) Handles OverViewMap.RasterItemDoubleClick
         Try
             ' The zoom uses the grid item's own projection. The switch to map mode comes after it.
-            Dim ext As New Extent(RasterItem.Polygon.Envelope)
+            Dim ext As New Extent(RasterItem.Polygon.EnvelopeInternal)
 
             ZoomToRect(ext, RasterItem.PROJ4)
 

@@ -176,7 +176,7 @@ Partial Public Class frmMap
                             If UserGeometrieCount > 0 And _AllowUserDrawOnlyOne Then
                                 ClearUserObjects()
                             End If
-                            Dim vFeat As New Feature(New DotSpatial.Topology.Point(Map.PixelToProj(e.Location)))
+                            Dim vFeat As New Feature(New NetTopologySuite.Geometries.Point(Map.PixelToProj(e.Location)))
                             _FeatureSet_User_Points.Features.Add(vFeat)
                             ' The feature set is tagged with the map's projection on every add, so
                             ' its coordinates are read in the projection they were taken in.
@@ -257,7 +257,7 @@ Partial Public Class frmMap
                                 ClearUserObjects()
                             End If
 
-                            Dim vFeat As New Feature(New Polygon(vPointList))
+                            Dim vFeat As New Feature(New Polygon(New LinearRing(vPointList.ToArray())))
                             _FeatureSet_User_Polygons.Features.Add(vFeat)
                             _FeatureSet_User_Polygons.ProjectionString = _MapPROJ4
                             _User_Points.Clear()
@@ -344,7 +344,7 @@ Partial Public Class frmMap
                                 ClearUserObjects()
                             End If
 
-                            Dim vFeat As New Feature(New Polygon(vPointList))
+                            Dim vFeat As New Feature(New Polygon(New LinearRing(vPointList.ToArray())))
                             _FeatureSet_User_Polygons.Features.Add(vFeat)
                             _FeatureSet_User_Polygons.ProjectionString = _MapPROJ4
                             ' Ends the rubber band, so Paint stops drawing the outline.

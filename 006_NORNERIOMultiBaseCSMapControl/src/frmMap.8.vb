@@ -88,7 +88,7 @@ Partial Public Class frmMap
                             SetNewMapModus(clsMap.eMapModus.OverviewMap)
                         Else
                             SetNewMapModus(clsMap.eMapModus.Map)
-                            ZoomToRect(New Extent(rsi.Polygon.Envelope.Minimum.X, rsi.Polygon.Envelope.Minimum.Y, rsi.Polygon.Envelope.Maximum.X, rsi.Polygon.Envelope.Maximum.Y), rsi.PROJ4)
+                            ZoomToRect(New Extent(rsi.Polygon.EnvelopeInternal.MinX, rsi.Polygon.EnvelopeInternal.MinY, rsi.Polygon.EnvelopeInternal.MaxX, rsi.Polygon.EnvelopeInternal.MaxY), rsi.PROJ4)
                         End If
 
                     Else

@@ -411,7 +411,7 @@ Partial Class frmMap
         Me.SearchPlaces.PROJ4 = Nothing
         clsProxyProperties2.Password = ""
         clsProxyProperties2.Port = 0
-        clsProxyProperties2.ProxyType = NORNERIO.Standard.BaseClasses.Enums.eProxyType.Kein_Proxy
+        clsProxyProperties2.ProxyType = NORNERIO.Standard.BaseClasses.Enums.eProxyType.eNoProxy
         clsProxyProperties2.URL = ""
         clsProxyProperties2.UserName = ""
         Me.SearchPlaces.Proxy = clsProxyProperties2

@@ -101,7 +101,7 @@ Partial Public Class frmMap
     ''' Assigning a new instance to a WithEvents field detaches the Handles-bound handlers from the
     ''' old instance and attaches them to the new one. Setting it to Nothing detaches them.
     ''' </summary>
-    Private WithEvents _frmWait As NORNERIO.Standard.frmWait
+    Private WithEvents _frmWait As New NORNERIO.Standard.frmWait
     Private WithEvents _frmPMF As frmMapPMF
 
     Private _MapType As clsEnums.eMapTypes

@@ -181,7 +181,7 @@ Partial Public Class frmMapGMap
             Try
                 ' This PROJ4String belongs to the shared application object, not to this form.
                 ' Setting it changes the value for every other user of _App.NetObjects.CoordSys.
-                _App.NetObjects.CoordSys.PROJ4String = Proj4WGS
+                _App.NetObjects.CoordSys.FromPROJ4String(Proj4WGS)
                 ' The overlays are cleared first, so assigning a new list replaces the shapes
                 ' drawn before rather than adding to them.
                 OL_Polygons.Polygons.Clear()
@@ -206,13 +206,13 @@ Partial Public Class frmMapGMap
                         ' not reset here. Assigning a second list therefore keeps the bounds from
                         ' the first one.
                         If _Geom_ZoomExtent Is Nothing Then
-                            _Geom_ZoomExtent = New DotSpatial.Data.Extent(g.Geometry.Envelope)
+                            _Geom_ZoomExtent = New DotSpatial.Data.Extent(g.Geometry.EnvelopeInternal)
                         Else
                             ExpandExtent(_Geom_ZoomExtent, g.Geometry)
                         End If
                     End If
                     If _Geom_ZoomExtent_All Is Nothing Then
-                        _Geom_ZoomExtent_All = New DotSpatial.Data.Extent(g.Geometry.Envelope)
+                        _Geom_ZoomExtent_All = New DotSpatial.Data.Extent(g.Geometry.EnvelopeInternal)
                     Else
                         ExpandExtent(_Geom_ZoomExtent_All, g.Geometry)
                     End If
@@ -277,7 +277,7 @@ Partial Public Class frmMapGMap
         Set(ByVal value As List(Of clsGeometry))
             Dim func As New clsFunctions
             Try
-                _App.NetObjects.CoordSys.PROJ4String = Proj4WGS
+                _App.NetObjects.CoordSys.FromPROJ4String(Proj4WGS)
                 OL_Lines.Routes.Clear()
                 OL_Lines.Markers.Clear()
                 For i As Integer = 0 To value.Count - 1
@@ -290,13 +290,13 @@ Partial Public Class frmMapGMap
                     End If
                     If g.IsZoomTo = True Then
                         If _Geom_ZoomExtent Is Nothing Then
-                            _Geom_ZoomExtent = New DotSpatial.Data.Extent(g.Geometry.Envelope)
+                            _Geom_ZoomExtent = New DotSpatial.Data.Extent(g.Geometry.EnvelopeInternal)
                         Else
                             ExpandExtent(_Geom_ZoomExtent, g.Geometry)
                         End If
                     End If
                     If _Geom_ZoomExtent_All Is Nothing Then
-                        _Geom_ZoomExtent_All = New DotSpatial.Data.Extent(g.Geometry.Envelope)
+                        _Geom_ZoomExtent_All = New DotSpatial.Data.Extent(g.Geometry.EnvelopeInternal)
                     Else
                         ExpandExtent(_Geom_ZoomExtent_All, g.Geometry)
                     End If
@@ -357,7 +357,7 @@ Partial Public Class frmMapGMap
     Public WriteOnly Property Geom_Points() As List(Of clsGeometry)
         Set(ByVal value As List(Of clsGeometry))
             Try
-                _App.NetObjects.CoordSys.PROJ4String = Proj4WGS
+                _App.NetObjects.CoordSys.FromPROJ4String(Proj4WGS)
                 OL_Points.Markers.Clear()
                 For i As Integer = 0 To value.Count - 1
                     Dim g As clsGeometry = value(i)
@@ -369,20 +369,20 @@ Partial Public Class frmMapGMap
                     End If
                     If g.IsZoomTo = True Then
                         If _Geom_ZoomExtent Is Nothing Then
-                            _Geom_ZoomExtent = New DotSpatial.Data.Extent(g.Geometry.Envelope)
+                            _Geom_ZoomExtent = New DotSpatial.Data.Extent(g.Geometry.EnvelopeInternal)
                         Else
                             ExpandExtent(_Geom_ZoomExtent, g.Geometry)
                         End If
                     End If
                     If _Geom_ZoomExtent_All Is Nothing Then
-                        _Geom_ZoomExtent_All = New DotSpatial.Data.Extent(g.Geometry.Envelope)
+                        _Geom_ZoomExtent_All = New DotSpatial.Data.Extent(g.Geometry.EnvelopeInternal)
                     Else
                         ExpandExtent(_Geom_ZoomExtent_All, g.Geometry)
                     End If
                     ' Geometry types other than Point and MultiPoint still widen the extents above
                     ' but add no marker.
-                    If TypeOf g.Geometry Is Point Then
-                        Dim p As Point = g.Geometry
+                    If TypeOf g.Geometry Is NetTopologySuite.Geometries.Point Then
+                        Dim p As NetTopologySuite.Geometries.Point = g.Geometry
                         Dim pl As New PointLatLng(p.Y, p.X)
                         Dim marker As New GMarkerGoogle(pl, GMarkerGoogleType.red_small) With {.ToolTipMode = MarkerTooltipMode.Never,
                                                                                                .ToolTipText = ""}
@@ -390,7 +390,7 @@ Partial Public Class frmMapGMap
                     ElseIf TypeOf g.Geometry Is MultiPoint Then
                         Dim mp As MultiPoint = g.Geometry
                         For j As Integer = 0 To mp.NumGeometries - 1
-                            Dim p As Point = mp.Geometries(j)
+                            Dim p As NetTopologySuite.Geometries.Point = mp.Geometries(j)
                             Dim pl As New PointLatLng(p.Y, p.X)
                             Dim marker As New GMarkerGoogle(pl, GMarkerGoogleType.red_small) With {.ToolTipMode = MarkerTooltipMode.Never,
                                                                                                    .ToolTipText = ""}
@@ -433,7 +433,7 @@ Partial Public Class frmMapGMap
                 For Each m As GMapMarker In OL_User_Points.Markers
                     ' User shapes are read back as X = longitude and Y = latitude, in the map's
                     ' WGS84 coordinates. They are not projected back to any other system.
-                    g = New Point(m.Position.Lng, m.Position.Lat)
+                    g = New NetTopologySuite.Geometries.Point(m.Position.Lng, m.Position.Lat)
                     geomList.Add(g)
                 Next
             End If
@@ -458,7 +458,7 @@ Partial Public Class frmMapGMap
                     For i As Integer = 0 To points.Count - 1
                         coords(i) = New Coordinate(points(i).Lng, points(i).Lat)
                     Next
-                    g = New Polygon(coords)
+                    g = New Polygon(New LinearRing(coords))
                     geomList.Add(g)
                 Next
             End If

@@ -19,7 +19,6 @@ Imports GMap.NET.WindowsForms
 Partial Public Class frmMapGMap
     Inherits Form
 
-    Private _frmWait As New frmWait
     Private _MapFunction As clsMap.eMapFunction = clsMap.eMapFunction.Pan
     Private _MapControlModus As clsMap.eMapControlModus = clsMap.eMapControlModus.Fundpunktanzeige
 
@@ -33,41 +32,6 @@ Partial Public Class frmMapGMap
     Private _AllowUserDrawLines As Boolean = False
     Private _AllowUserDrawPolygons As Boolean = False
 
-    Property AllowUserDrawPoints() As Boolean
-        Get
-            Return _AllowUserDrawPoints
-        End Get
-        Set(ByVal value As Boolean)
-            _AllowUserDrawPoints = value
-        End Set
-    End Property
-
-    Property AllowUserDrawRects() As Boolean
-        Get
-            Return _AllowUserDrawRects
-        End Get
-        Set(ByVal value As Boolean)
-            _AllowUserDrawRects = value
-        End Set
-    End Property
-
-    Property AllowUserDrawLines() As Boolean
-        Get
-            Return _AllowUserDrawLines
-        End Get
-        Set(ByVal value As Boolean)
-            _AllowUserDrawLines = value
-        End Set
-    End Property
-
-    Property AllowUserDrawPolygons() As Boolean
-        Get
-            Return _AllowUserDrawPolygons
-        End Get
-        Set(ByVal value As Boolean)
-            _AllowUserDrawPolygons = value
-        End Set
-    End Property
 
 #End Region
 
@@ -104,7 +68,7 @@ Partial Public Class frmMapGMap
         _MapControlModus = MapControlModus
 
         KryptonManager = _App.System.KryptonManager
-        _Optionen = New clsOptionen(_App)
+        _Optionen = New NORNERIO.MultiBaseCS.BaseClasses.clsOptionen(_App)
 
 
         OverViewMap.Application = _App
@@ -247,7 +211,7 @@ Partial Public Class frmMapGMap
 
     End Sub
 
-    Public Sub Dispose()
+    Public Overloads Sub Dispose()
         Me.GMapControl.Dispose()
     End Sub
 
@@ -262,18 +226,18 @@ Partial Public Class frmMapGMap
 
         Try
 
-            If Geometry.Envelope.Minimum.X < Extent.MinX Then
-                Extent.MinX = Geometry.Envelope.Minimum.X
+            If Geometry.EnvelopeInternal.MinX < Extent.MinX Then
+                Extent.MinX = Geometry.EnvelopeInternal.MinX
             End If
-            If Geometry.Envelope.Minimum.Y < Extent.MinY Then
-                Extent.MinY = Geometry.Envelope.Minimum.Y
+            If Geometry.EnvelopeInternal.MinY < Extent.MinY Then
+                Extent.MinY = Geometry.EnvelopeInternal.MinY
             End If
 
-            If Geometry.Envelope.Maximum.X > Extent.MaxX Then
-                Extent.MaxX = Geometry.Envelope.Maximum.X
+            If Geometry.EnvelopeInternal.MaxX > Extent.MaxX Then
+                Extent.MaxX = Geometry.EnvelopeInternal.MaxX
             End If
-            If Geometry.Envelope.Maximum.Y > Extent.MaxY Then
-                Extent.MaxY = Geometry.Envelope.Maximum.Y
+            If Geometry.EnvelopeInternal.MaxY > Extent.MaxY Then
+                Extent.MaxY = Geometry.EnvelopeInternal.MaxY
             End If
 
         Catch ex As Exception
@@ -384,7 +348,7 @@ Partial Public Class frmMapGMap
 
         Try
 
-            Dim _Point As New DotSpatial.Topology.Point(GMapControl.Position.Lng, GMapControl.Position.Lat)
+            Dim _Point As New NetTopologySuite.Geometries.Point(GMapControl.Position.Lng, GMapControl.Position.Lat)
 
             ' A position of exactly 0/0 counts as not yet set, so no region icon is placed.
             If _Point.X = 0 And _Point.Y = 0 Then Return
@@ -490,7 +454,7 @@ Partial Public Class frmMapGMap
 
             SetNewMapModus(_MapModus)
 
-            Dim _Point As New DotSpatial.Topology.Point(GMapControl.Position.Lng, GMapControl.Position.Lat)
+            Dim _Point As New NetTopologySuite.Geometries.Point(GMapControl.Position.Lng, GMapControl.Position.Lat)
 
             If _Point.X = 0 And _Point.Y = 0 Then Return
 
@@ -506,7 +470,7 @@ Partial Public Class frmMapGMap
             If _RasterItem IsNot Nothing Then
                 OverViewMap.SetMapRegionIcon(_RasterItem)
             Else
-                OverViewMap.SetMapRegionIcon(New DotSpatial.Topology.Point(_Point), clsGMapMaps.Proj4WGS)
+                OverViewMap.SetMapRegionIcon(New NetTopologySuite.Geometries.Point(_Point), clsGMapMaps.Proj4WGS)
             End If
 
 

@@ -396,8 +396,8 @@ Partial Public Class frmMapGMap
 
 			' CoordSys takes the raster's PROJ4 so that IsEqual compares it with WGS. When the two
 			' are equal, the extent reaches ZoomToRect unprojected.
-			Me._App.NetObjects.CoordSys.PROJ4String = RasterItem.PROJ4
-			Extent = New DotSpatial.Data.Extent(RasterItem.Polygon.Envelope)
+			Me._App.NetObjects.CoordSys.FromPROJ4String(RasterItem.PROJ4)
+			Extent = New DotSpatial.Data.Extent(RasterItem.Polygon.EnvelopeInternal)
 
 			If Me._App.NetObjects.CoordSys.IsEqual(Me.Proj4WGS) = False Then
 				Me._App.NetObjects.Projection.ProjectPoint(Extent.MinX, Extent.MinY, RasterItem.PROJ4, Me.Proj4WGS)
@@ -413,7 +413,7 @@ Partial Public Class frmMapGMap
 	End Sub
 	Private Sub OverViewMap_SelectBoxFinal(SelectBox As DotSpatial.Data.Extent, Proj4 As String) Handles OverViewMap.SelectBoxFinal
 		Try
-			Me._App.NetObjects.CoordSys.PROJ4String = Proj4
+			Me._App.NetObjects.CoordSys.FromPROJ4String(Proj4)
 			If Me._App.NetObjects.CoordSys.IsEqual(Me.Proj4WGS) = False Then
 				Me._App.NetObjects.Projection.ProjectPoint(SelectBox.MinX, SelectBox.MinY, Proj4, Me.Proj4WGS)
 				Me._App.NetObjects.Projection.ProjectPoint(SelectBox.MaxX, SelectBox.MaxY, Proj4, Me.Proj4WGS)

@@ -64,16 +64,16 @@ Partial Public Class frmMapGMap
             ' from the server.
             _HasWebConnection = True
         Else
-            _HasWebConnection = clsGlobalFunctions.CheckWebConnection()
+            _HasWebConnection = NORNERIO.Standard.Components.clsGlobalFunctions.CheckWebConnection()
         End If
 
         ' Cache-Einstellungen
         If Application.Map.GMap_IsCacheUsed Then
             ' globalen MS-SQL PURECache setzen.
-            GMapControl.Manager.SecondaryCache = _App.Map.GMap_MsSQLPureImageCache
+            GMapControl.Manager.SecondaryCache = _App.Map.GMap_Cache
             ' A local file cache is used only when no SQL-server cache is set. Both operands of
             ' And are evaluated, so GMap_LocalCacheFile must not be Nothing.
-            If Application.Map.GMap_LocalCacheFile.Trim <> "" And GMapControl.Manager.SecondaryCache Is Nothing Then
+            If Application.Parameter.WebTileFileCache.Value.Trim <> "" And GMapControl.Manager.SecondaryCache Is Nothing Then
 
                 ' Default-Cache-Location setzen
                 Try
@@ -86,10 +86,10 @@ Partial Public Class frmMapGMap
                     ' since the stored date.
                     If DateDiff(DateInterval.Day, lastOptimize, Now) > 30 Then
                         ' mehr als 30 Tage her: optimieren
-                        If Not Application.Map.GMap_LocalCacheFile.EndsWith("\") Then
-                            GMapControl.Manager.OptimizeMapDb(Application.Map.GMap_LocalCacheFile.Trim & "\" & "TileDBv5\en\Data.gmdb")
+                        If Not Application.Parameter.WebTileFileCache.Value.EndsWith("\") Then
+                            GMapControl.Manager.OptimizeMapDb(Application.Parameter.WebTileFileCache.Value.Trim & "\" & "TileDBv5\en\Data.gmdb")
                         Else
-                            GMapControl.Manager.OptimizeMapDb(Application.Map.GMap_LocalCacheFile.Trim & "TileDBv5\en\Data.gmdb")
+                            GMapControl.Manager.OptimizeMapDb(Application.Parameter.WebTileFileCache.Value.Trim & "TileDBv5\en\Data.gmdb")
                         End If
                         _App.NetObjects.Registry.Save34uFormSetting(Application.Version.AppTitle, cRegistryName, "GMap_LastOptimize", Now.ToShortDateString)
                     End If
@@ -99,11 +99,11 @@ Partial Public Class frmMapGMap
                 ' Lets the window repaint after a possibly long optimisation.
                 System.Windows.Forms.Application.DoEvents()
 
-                GMapControl.CacheLocation = Application.Map.GMap_LocalCacheFile.Trim
+                GMapControl.CacheLocation = Application.Parameter.WebTileFileCache.Value.Trim
             End If
             ' With no cache at all only the server is used. With any cache, tiles also come from
             ' the server when online, and only from the cache when offline.
-            If Application.Map.GMap_LocalCacheFile.Trim = "" And GMapControl.Manager.SecondaryCache Is Nothing Then
+            If Application.Parameter.WebTileFileCache.Value.Trim = "" And GMapControl.Manager.SecondaryCache Is Nothing Then
                 GMapControl.Manager.Mode = AccessMode.ServerOnly
             Else
                 If _HasWebConnection Then
@@ -219,7 +219,7 @@ Partial Public Class frmMapGMap
                         If Not _App.NetObjects.CoordSys.IsEqual(Proj4WGS) Then
                             _App.NetObjects.Projection.ProjectGeometry(Poly, Rasteritem.PROJ4, Proj4WGS)
                         End If
-                        ZoomToRect(New Extent(Rasteritem.Polygon.Envelope.Minimum.X, Rasteritem.Polygon.Envelope.Minimum.Y, Rasteritem.Polygon.Envelope.Maximum.X, Rasteritem.Polygon.Envelope.Maximum.Y))
+                        ZoomToRect(New Extent(Rasteritem.Polygon.EnvelopeInternal.MinX, Rasteritem.Polygon.EnvelopeInternal.MinY, Rasteritem.Polygon.EnvelopeInternal.MaxX, Rasteritem.Polygon.EnvelopeInternal.MaxY))
                     End If
                 Else
                     SetNewMapModus(clsMap.eMapModus.OverviewMap)
@@ -228,7 +228,7 @@ Partial Public Class frmMapGMap
         End Select
 
         ' Editknopf einblenden
-        If Application.Version.AppType <> clsEnums.eAppType.Export And _App.Map.GMap_MsSQLPureImageCache IsNot Nothing Then
+        If Application.Version.AppType <> clsEnums.eAppType.Export And _App.Map.GMap_Cache IsNot Nothing Then
             Select Case Application.User.UserGroup
                 Case clsEnums.eUserGroup.AppSuperUser, clsEnums.eUserGroup.AppUserFreigeber
                     cmdEditData.Visible = True
@@ -251,7 +251,7 @@ Partial Public Class frmMapGMap
             For i = 1 To _ValidMaps.Count
                 Dim Provider = TryCast(_ValidMaps(i), GMapProvider)
                 ' Ids are compared through GUID_Equal rather than as raw strings.
-                If clsGlobalFunctions.GUID_Equal(Provider.Id.ToString, GUID_Provider) Then
+                If NORNERIO.Standard.Components.clsGlobalFunctions.GUID_Equal(Provider.Id.ToString, GUID_Provider) Then
                     Return Provider
                 End If
             Next
@@ -417,7 +417,7 @@ Partial Public Class frmMapGMap
 
                     If Not GMapControl.Manager.SecondaryCache Is Nothing Then
                         stlCacheDataBase.Image = _App.NetObjects.Ressourcen.GetImage(eIcons.DataBaseServer)
-                        stlCacheDataBase.ToolTipText = "SQL-Server Kartencache: " & Application.Map.GMap_CacheServerConnectionStringText
+                        stlCacheDataBase.ToolTipText = "SQL-Server Kartencache: " & Application.Map.GMap_ServerCacheConnectionStringText
                     ElseIf GMapControl.CacheLocation.Trim <> "" Then
                         stlCacheDataBase.Image = _App.NetObjects.Ressourcen.GetImage(eIcons.Folder)
                         stlCacheDataBase.ToolTipText = "Lokaler Kartencache: " & GMapControl.CacheLocation.Trim
@@ -432,7 +432,7 @@ Partial Public Class frmMapGMap
 
                     If Not GMapControl.Manager.SecondaryCache Is Nothing Then
                         stlCacheDataBase.Image = _App.NetObjects.Ressourcen.GetImage(eIcons.DataBaseServer)
-                        stlCacheDataBase.ToolTipText = "SQL-Server Kartencache: " & Application.Map.GMap_CacheServerConnectionStringText
+                        stlCacheDataBase.ToolTipText = "SQL-Server Kartencache: " & Application.Map.GMap_ServerCacheConnectionStringText
                     ElseIf GMapControl.CacheLocation.Trim <> "" Then
                         stlCacheDataBase.Image = _App.NetObjects.Ressourcen.GetImage(eIcons.Folder)
                         stlCacheDataBase.ToolTipText = "Lokaler Kartencache: " & GMapControl.CacheLocation.Trim

@@ -490,7 +490,7 @@ Partial Class frmMapGMap
         Me.SearchPlaces.PROJ4 = Nothing
         ProxyProperties2.Password = ""
         ProxyProperties2.Port = 0
-        ProxyProperties2.ProxyType = NORNERIO.Standard.BaseClasses.Enums.eProxyType.NoProxy
+        ProxyProperties2.ProxyType = NORNERIO.Standard.BaseClasses.Enums.eProxyType.eNoProxy
         ProxyProperties2.URL = ""
         ProxyProperties2.UserName = ""
         Me.SearchPlaces.Proxy = ProxyProperties2

@@ -97,13 +97,13 @@ Partial Public Class frmMapGMap
     ''' <summary>
     ''' The Frozen Windox for running some background processes
     ''' </summary>
-    Private WithEvents _frmWait As NORNERIO.Standard.frmWait
+    Private WithEvents _frmWait As New NORNERIO.Standard.frmWait
 
     ''' <summary>
     ''' Application and options objects are shared with the caller and are not disposed here.
     ''' </summary>
     Private _App As NORNERIO.MultiBaseCS.BaseClasses.clsApplication
-    Private _Optionen As NORNERIO.MultiBaseCS.Options.clsOptionen
+    Private _Optionen As NORNERIO.MultiBaseCS.BaseClasses.clsOptionen
 
     Private _MapModus As clsMap.eMapModus
 

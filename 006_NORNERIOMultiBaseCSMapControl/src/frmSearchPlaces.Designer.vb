@@ -36,13 +36,13 @@ Partial Class frmSearchPlaces
         Me.SearchPlaces.Dock = System.Windows.Forms.DockStyle.Fill
         Me.SearchPlaces.Location = New System.Drawing.Point(0, 0)
         Me.SearchPlaces.Name = "SearchPlaces"
-        Me.SearchPlaces.PROJ4 = Nothing
+        ' set aside: SearchPlaces has no PROJ4 (it returns WGS84 only): Me.SearchPlaces.PROJ4 = Nothing
         BaseClasses_clsProxyProperties4.Password = ""
         BaseClasses_clsProxyProperties4.Port = 0
-        BaseClasses_clsProxyProperties4.ProxyType = NORNERIO.Standard.BaseClasses.Enums.eProxyType.NoProxy
+        BaseClasses_clsProxyProperties4.ProxyType = NORNERIO.Standard.BaseClasses.Enums.eProxyType.eNoProxy
         BaseClasses_clsProxyProperties4.URL = ""
         BaseClasses_clsProxyProperties4.UserName = ""
-        Me.SearchPlaces.Proxy = BaseClasses_clsProxyProperties4
+        ' set aside: SearchPlaces has no Proxy (the application's proxy serves it): Me.SearchPlaces.Proxy = BaseClasses_clsProxyProperties4
         Me.SearchPlaces.Size = New System.Drawing.Size(213, 533)
         Me.SearchPlaces.TabIndex = 0
         '

@@ -5,13 +5,14 @@ Public Class frmSearchPlaces
     ' <summary> Anwendungsobjekt</summary>
     Private _App As New NORNERIO.MultiBaseCS.BaseClasses.clsApplication
 
-    ' <summary> Ort wurde ausgewählt</summary>
-    Public Event OrtSelect(Ort As Standard.DATA.clsDataOrt)
+    ' <summary> Ort wurde ausgewählt (WGS84, x before y)</summary>
+    Public Event OrtSelect(xWGS84 As Double, yWGS84 As Double)
 
     ''' <summary> Anwendungsobjekt verteilen</summary>
     Public Property Application As BaseClasses.clsApplication
         Set(value As BaseClasses.clsApplication)
             _App = value
+            SearchPlaces.Application = _App
             KryptonManager = _App.System.KryptonManager
         End Set
         Get
@@ -29,11 +30,11 @@ Public Class frmSearchPlaces
     End Sub
 
     ' <summary> Ort wurde ausgewählt</summary>
-    Private Sub SearchPlaces_OrtSelect(Ort As Standard.DATA.clsDataOrt) Handles SearchPlaces.OrtSelect
+    Private Sub SearchPlaces_OrtSelect(xWGS84 As Double, yWGS84 As Double) Handles SearchPlaces.OrtSelect
         Try
             ' Any exception thrown by a subscriber is logged here and does not reach the search
             ' control.
-            RaiseEvent OrtSelect(Ort)
+            RaiseEvent OrtSelect(xWGS84, yWGS84)
         Catch ex As Exception
             Standard.Components.clsLog.LogError(Reflection.Assembly.GetExecutingAssembly, Reflection.MethodBase.GetCurrentMethod, Reflection.MethodBase.GetCurrentMethod.Name, ex, Standard.Components.clsLog.eLogType.Anwender, "", "")
         End Try
@@ -43,6 +44,7 @@ Public Class frmSearchPlaces
         MyBase.new
         InitializeComponent()
         _App = Application
+        SearchPlaces.Application = _App
         ' Replaces the designer-created palette manager with the application-wide one, so
         ' Application must not be Nothing.
         KryptonManager = _App.System.KryptonManager

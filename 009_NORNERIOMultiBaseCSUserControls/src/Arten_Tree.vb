@@ -1,4 +1,4 @@
-Imports NORNERIO.MultiBaseCS.BaseClasses
+﻿Imports NORNERIO.MultiBaseCS.BaseClasses
 Imports NORNERIO.MultiBaseCS.BaseClasses.clsEnums
 Imports NORNERIO.MultiBaseCS.Tables.clsTables
 Imports NORNERIO.Standard.BaseClasses.clsGlobalFunctions
@@ -131,9 +131,9 @@ Public Class Arten_Tree
 
         ' The numeric constant passed here is what Menu_Clicked reads back from the item's Tag, so
         ' the constants and the Select Case must stay in step.
-        _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenu_Tree, cCMenu_Filter_Beobachtungen.ToString, "Nach Art filtern", cCMenu_Filter_Beobachtungen, _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.Search), "Nach Art filtern", 3, AddressOf Menu_Clicked, Keys.None)
-        _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenu_Tree, cCMenu_Filter_Beobachtungen_Rekursiv.ToString, "Nach Art filtern (rekursiv)", cCMenu_Filter_Beobachtungen_Rekursiv, _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.Search), "Nach Art filtern (rekursiv)", 3, AddressOf Menu_Clicked, Keys.None)
-        _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenu_Tree, cCMenu_Show_Artensteckbrief.ToString, "Artensteckbrief anzeigen", cCMenu_Show_Artensteckbrief, _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.BuendelEdit), "Artensteckbrief anzeigen", 3, AddressOf Menu_Clicked, Keys.None)
+        _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenu_Tree, cCMenu_Filter_Beobachtungen.ToString, "Nach Art filtern", cCMenu_Filter_Beobachtungen, _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.Search), "Nach Art filtern", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
+        _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenu_Tree, cCMenu_Filter_Beobachtungen_Rekursiv.ToString, "Nach Art filtern (rekursiv)", cCMenu_Filter_Beobachtungen_Rekursiv, _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.Search), "Nach Art filtern (rekursiv)", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
+        _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenu_Tree, cCMenu_Show_Artensteckbrief.ToString, "Artensteckbrief anzeigen", cCMenu_Show_Artensteckbrief, _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.BuendelEdit), "Artensteckbrief anzeigen", ToolStripItemDisplayStyle.ImageAndText, AddressOf Menu_Clicked, Keys.None)
 
 
         trvArten.ContextMenuStrip = _ContextMenu_Tree
@@ -217,19 +217,19 @@ Public Class Arten_Tree
         Dim ChildDatas As List(Of clsArtNodeData)
 
         ' Daten des Root-Knotens mit Start-Parametern belegen
-        Artdaten.Table = eTables.Invalid
-        ' When Init_Root_Kategorie is 0, Table stays Invalid and the root level is whatever
+        Artdaten.Table = eTables.tblArten
+        ' When Init_Root_Kategorie is 0, Table stays tblArten with ID_Art 0 and the root level is whatever
         ' GetArtenChildNodes returns for that.
         If Me.Init_Root_Kategorie <> 0 Then
             With Artdaten
-                .Table = eTables.tblArtenKategorien
+                .Table = eTables.tblKategorie
                 .ID_Kategorie = CInt(Me.Init_Root_Kategorie)
                 .ID_Art = 0
             End With
         End If
 
         ' Root-Childdaten auslesen
-        ChildDatas = _App.NetObjects.Functions.GetArtenChildNodes(_App.Database.OLEDBConnection, Artdaten, "")
+        ChildDatas = _App.NetObjects.Functions.GetArtenChildNodes(_App.Database.OLEDBConnection, Artdaten)
 
         ' Nun die einzelnen Root-Nodes der Struktur erzeugen
         For Each Artdaten In ChildDatas
@@ -268,15 +268,15 @@ Public Class Arten_Tree
         If oData Is Nothing Then Return ""
 
         Select Case _App.Optionen.Options.ArtDisplayModus
-            Case eArtDisplayModus.AlsDeutscherName
+            Case eArtDisplayModus.Art_Deutsch
                 Return oData.Art_Deutsch
-            Case eArtDisplayModus.AlsWissName
+            Case eArtDisplayModus.Art_Wissenschaftlich
                 Return oData.Art_Wissenschaftlich
-            Case eArtDisplayModus.AlsWissNameAutor
+            Case eArtDisplayModus.Art_Wissenschaftlich_Autor
                 Return oData.Art_Wissenschaftlich_Autor
-            Case eArtDisplayModus.AlsWissNameSubgenus
+            Case eArtDisplayModus.Art_Subgenus
                 Return oData.Art_Subgenus
-            Case eArtDisplayModus.AlsWissNameSubgenusAutor
+            Case eArtDisplayModus.Art_Subgenus_Autor
                 Return oData.Art_Subgenus_Autor
             Case Else
                 Return oData.Art_Wissenschaftlich_Autor
@@ -299,7 +299,7 @@ Public Class Arten_Tree
         ' This removes the placeholder, or the previously loaded children, before the fresh query.
         oNode.Nodes.Clear()
         Dim NewNode As TreeNode
-        Dim ChildDatas As List(Of clsArtNodeData) = _App.NetObjects.Functions.GetArtenChildNodes(_App.Database.OLEDBConnection, CType(oNode.Tag, clsArtNodeData), "")
+        Dim ChildDatas As List(Of clsArtNodeData) = _App.NetObjects.Functions.GetArtenChildNodes(_App.Database.OLEDBConnection, CType(oNode.Tag, clsArtNodeData))
 
         For Each oArtData As clsArtNodeData In ChildDatas
             NewNode = New TreeNode(GetNodeText(oArtData))

@@ -30,7 +30,7 @@ Partial Public Class Beobachtung
         ' Geographic item info is hidden for Access OLEDB and PostgreSQL databases and shown
         ' for every other DBMS.
         Select Case _App.Database.DBMS
-            Case eDBMS.AccessOLEDB, eDBMS.ePostGreSQL
+            Case eDBMS.eAccess, eDBMS.ePostGreSQL
                 cmdInfoGeographicItems.Visible = False
             Case Else
                 cmdInfoGeographicItems.Visible = True
@@ -142,24 +142,24 @@ Partial Public Class Beobachtung
 
 
         '*** Assign Disabled
-        cmdOrtRasterAssistent.Enabled = CInt(IIf(IsEditOrt And IsEditBeobachtung, ButtonEnabled.[True], ButtonEnabled.[False]))
-        cmdOrtCoordsCode.Enabled = CInt(IIf(IsEditOrt And IsEditBeobachtung, ButtonEnabled.[True], ButtonEnabled.[False]))
-        cmdOrtSearch.Enabled = CInt(IIf(IsEditBeobachtung, ButtonEnabled.[True], ButtonEnabled.[False]))
+        cmdOrtRasterAssistent.Enabled = CInt(IIf(IsEditOrt And IsEditBeobachtung, ComponentFactory.Krypton.Toolkit.ButtonEnabled.[True], ComponentFactory.Krypton.Toolkit.ButtonEnabled.[False]))
+        cmdOrtCoordsCode.Enabled = CInt(IIf(IsEditOrt And IsEditBeobachtung, ComponentFactory.Krypton.Toolkit.ButtonEnabled.[True], ComponentFactory.Krypton.Toolkit.ButtonEnabled.[False]))
+        cmdOrtSearch.Enabled = CInt(IIf(IsEditBeobachtung, ComponentFactory.Krypton.Toolkit.ButtonEnabled.[True], ComponentFactory.Krypton.Toolkit.ButtonEnabled.[False]))
         If pl Is Nothing Then
-            cmdOrtShowMap.Enabled = ButtonEnabled.[False]
+            cmdOrtShowMap.Enabled = ComponentFactory.Krypton.Toolkit.ButtonEnabled.[False]
         Else
             ' The map opens for a new record or when pl carries a non-blank data GUID. With no
             ' pl it is always disabled.
-            cmdOrtShowMap.Enabled = CInt(IIf((Me.Beobachtung_IsNew = True) Or (pl.GUID_Daten.Trim() <> ""), ButtonEnabled.[True], ButtonEnabled.[False]))
+            cmdOrtShowMap.Enabled = CInt(IIf((Me.Beobachtung_IsNew = True) Or (pl.GUID_Daten.Trim() <> ""), ComponentFactory.Krypton.Toolkit.ButtonEnabled.[True], ComponentFactory.Krypton.Toolkit.ButtonEnabled.[False]))
         End If
-        cmdArtSearch.Enabled = CInt(IIf(IsEditBeobachtung, ButtonEnabled.[True], ButtonEnabled.[False]))
+        cmdArtSearch.Enabled = CInt(IIf(IsEditBeobachtung, ComponentFactory.Krypton.Toolkit.ButtonEnabled.[True], ComponentFactory.Krypton.Toolkit.ButtonEnabled.[False]))
 
         '*** Remove description
         HeaderAllgemein.ValuesPrimary.Description = ""
 
         '*** reset lock button state
         Me.cmdLock.Visible = False
-        Me.cmdLock.Checked = ButtonCheckState.Unchecked
+        Me.cmdLock.Checked = ComponentFactory.Krypton.Toolkit.ButtonEnabled.[False]
 
         '*** assign header
         If Not _Beobachtung Is Nothing Then
@@ -172,11 +172,11 @@ Partial Public Class Beobachtung
             Else
                 If _Beobachtung.ID_Daten > 0 Then
                     Select Case _Beobachtung.ID_AddIn
-                        Case eAddInType.BirdRing
+                        Case eAddInType.Birdbase
                             ' BirdRing records show Ringnummer, while BirdRingMB records show
                             ' RingnummerText.
                             HeaderAllgemein.ValuesPrimary.Description = "ID_Daten: " & _Beobachtung.ID_Daten & ", Ringnummer: " & _Beobachtung.Ringnummer
-                        Case eAddInType.BirdRingMB
+                        Case eAddInType.BatBase
                             HeaderAllgemein.ValuesPrimary.Description = "ID_Daten: " & _Beobachtung.ID_Daten & ", Ringnummer: " & _Beobachtung.RingnummerText
                         Case Else
                             HeaderAllgemein.ValuesPrimary.Description = "ID_Daten: " & _Beobachtung.ID_Daten
@@ -191,11 +191,11 @@ Partial Public Class Beobachtung
             If Me.IsLocked Then
                 '*** is locked
                 cmdLock.Visible = True
-                cmdLock.Checked = ButtonCheckState.Checked
+                cmdLock.Checked = ComponentFactory.Krypton.Toolkit.ButtonEnabled.[True]
                 ' Unlocking needs both the application-wide lock permission and the user's
                 ' ItemLock right. Without them the button stays visible and checked, with a
                 ' tooltip that offers no action.
-                If _App.UserRights.AllowLockItems And _App.[User].HasRights(eUserRights.ItemLock, "", "", "") Then
+                If _App.UserRights.AllowLockItems And _App.[User].HasRights(eUserRights.eEditLockStatus, "", "", "") Then
                     '*** allow unlock
                     cmdLock.ToolTipTitle = "Änderungsschutz aktiv, hier klicken um den Änderungsschutz auszuschalten"
                 Else
@@ -204,10 +204,10 @@ Partial Public Class Beobachtung
                 End If
             Else
                 '*** is not locked
-                cmdLock.Checked = ButtonCheckState.Unchecked
+                cmdLock.Checked = ComponentFactory.Krypton.Toolkit.ButtonEnabled.[False]
                 ' An unlocked record shows the lock button only to users who may lock.
                 ' Otherwise it stays hidden from the reset above.
-                If _App.UserRights.AllowLockItems And _App.[User].HasRights(eUserRights.ItemLock, "", "", "") Then
+                If _App.UserRights.AllowLockItems And _App.[User].HasRights(eUserRights.eEditLockStatus, "", "", "") Then
                     '*** allow lock
                     cmdLock.ToolTipTitle = "Änderungsschutz nicht aktiv, hier klicken um den Änderungsschutz einzuschalten"
                     cmdLock.Visible = True
@@ -217,7 +217,7 @@ Partial Public Class Beobachtung
 
         ' The tooltip names the map a click switches to, which is the opposite of the one
         ' currently shown.
-        cmdMapType.Checked = CType(IIf(Me.IsShowWebTileMap, ButtonCheckState.Checked, ButtonCheckState.Unchecked), ButtonCheckState)
+        cmdMapType.Checked = CType(IIf(Me.IsShowWebTileMap, ComponentFactory.Krypton.Toolkit.ButtonEnabled.[True], ComponentFactory.Krypton.Toolkit.ButtonEnabled.[False]), ComponentFactory.Krypton.Toolkit.ButtonEnabled)
         If Me.IsShowWebTileMap Then
             cmdMapType.ToolTipTitle = "Fundpunkt auf Übersichtskarte anzeigen"
         Else
@@ -254,17 +254,17 @@ Partial Public Class Beobachtung
 
         ' All three info buttons are cleared first, so at most one is checked. A DetailModus
         ' outside these three cases leaves none checked.
-        cmdInfoArt.Checked = ButtonCheckState.Unchecked
-        cmdInfoBeobachtung.Checked = ButtonCheckState.Unchecked
-        cmdInfoGeographicItems.Checked = ButtonCheckState.Unchecked
+        cmdInfoArt.Checked = ComponentFactory.Krypton.Toolkit.ButtonEnabled.[False]
+        cmdInfoBeobachtung.Checked = ComponentFactory.Krypton.Toolkit.ButtonEnabled.[False]
+        cmdInfoGeographicItems.Checked = ComponentFactory.Krypton.Toolkit.ButtonEnabled.[False]
 
         Select Case DetailModus
             Case eDetailModus.InfoArt
-                cmdInfoArt.Checked = ButtonCheckState.Checked
+                cmdInfoArt.Checked = ComponentFactory.Krypton.Toolkit.ButtonEnabled.[True]
             Case eDetailModus.InfoBeobachtung
-                cmdInfoBeobachtung.Checked = ButtonCheckState.Checked
+                cmdInfoBeobachtung.Checked = ComponentFactory.Krypton.Toolkit.ButtonEnabled.[True]
             Case eDetailModus.InfoGeographicItems
-                cmdInfoGeographicItems.Checked = ButtonCheckState.Checked
+                cmdInfoGeographicItems.Checked = ComponentFactory.Krypton.Toolkit.ButtonEnabled.[True]
         End Select
 
         If Standard.BaseClasses.clsGlobalFunctions.IsNumber(txtArt.Value) Then
@@ -288,7 +288,7 @@ Partial Public Class Beobachtung
         If ID_Art > 0 And Not _App.NetObjects.Functions.IsNegativNachweis(ID_Art) And Not _App.NetObjects.Functions.IsDummyArt(ID_Art) And Not _App.NetObjects.Functions.IsNichtKartiert(ID_Art) Then
 
             '*** Check Relations
-            cmdArtLiteratur.Enabled = ButtonEnabled.True
+            cmdArtLiteratur.Enabled = ComponentFactory.Krypton.Toolkit.ButtonEnabled.True
 
             ' The mapping count is queried only when the resolved species differs from the
             ' last one checked, so repeated refreshes of the same species cost no database
@@ -309,7 +309,7 @@ Partial Public Class Beobachtung
 
         Else
             cmdArtLiteratur.Image = _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.Buch)
-            cmdArtLiteratur.Enabled = ButtonEnabled.[False]
+            cmdArtLiteratur.Enabled = ComponentFactory.Krypton.Toolkit.ButtonEnabled.[False]
         End If
 
 

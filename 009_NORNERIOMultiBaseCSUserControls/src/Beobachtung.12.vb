@@ -405,16 +405,16 @@ Partial Public Class Beobachtung
             ' Voegel it follows IsAlter for any species. For Tierklassen it also needs a numeric
             ' bat species and ID_AddIn = 13. With no _Beobachtung loaded, Alter stays hidden.
             Select Case _Beobachtung.ID_Kategorie
-                Case eKategorie.Tiere, eKategorie.Voegel
+                Case clsEnums.eKategorie.Voegel
 
                     istFledermaus = Optionen.ViewControlSettings.IsAlter
 
-                Case eKategorie.Tierklassen
+                Case clsEnums.eKategorie.Saeugetiere
                     If IsNumber(txtArt.Value) Then
                         ' The value is converted to Integer only after IsNumber has confirmed it
                         ' is numeric.
                         Dim id_art As Integer = txtArt.Value
-                        If IsFledermaus(id_art, _App) = True Then
+                        If NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.IsFledermaus(id_art, _App) = True Then
                             If _Beobachtung.ID_AddIn = 13 Then
                                 istFledermaus = Optionen.ViewControlSettings.IsAlter
                             End If
@@ -473,7 +473,7 @@ Partial Public Class Beobachtung
         ' The earlier value, which controlled the Alter field, is no longer used.
         istFledermaus = False
         If IsNumber(txtArt.Value) Then
-            istFledermaus = IsFledermaus(txtArt.Value, _App)
+            istFledermaus = NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.IsFledermaus(txtArt.Value, _App)
         End If
 
         ' Bats never show the Allochthonie checkbox. For them the IsAllochthonie setting instead
@@ -531,7 +531,7 @@ Partial Public Class Beobachtung
         ' the Alter and Anzahl blocks. Only Botanik and Flechten can show Substrat,
         ' Substratzustand, Trägerbaum and Deckungsgrad.
         Select Case Me.ID_Kategorie
-            Case eKategorie.Botanik, eKategorie.Flechten
+            Case clsEnums.eKategorie.Pflanzen, clsEnums.eKategorie.Pilze
 
                 ' From here on isSHapeInfoEnabled is reused to hold the Substrat setting, and
                 ' below the Trägerbaum setting. It no longer says anything about shape info, which
@@ -599,7 +599,7 @@ Partial Public Class Beobachtung
 
 
         Select Case Me.ID_Kategorie
-            Case eKategorie.Botanik, eKategorie.Flechten
+            Case clsEnums.eKategorie.Pflanzen, clsEnums.eKategorie.Pilze
 
                 isSHapeInfoEnabled = Optionen.ViewControlSettings.IsTraegerbaum
                 isSubstratZustand = Optionen.ViewControlSettings.IsDeckungsgrad
@@ -736,7 +736,7 @@ Partial Public Class Beobachtung
         Dim isMaennlichWeiblich As Boolean = True
         If Not _Beobachtung Is Nothing Then
             Select Case _Beobachtung.ID_Kategorie
-                Case eKategorie.Botanik, eKategorie.Flechten
+                Case clsEnums.eKategorie.Pflanzen, clsEnums.eKategorie.Pilze
                     ' Plants and lichens reuse the male/female count fields for flowering and
                     ' non-flowering counts, controlled by a separate setting.
                     isMaennlichWeiblich = Optionen.ViewControlSettings.IsAnzahlBluehend

@@ -587,9 +587,9 @@ Partial Public Class Beobachtung
         _NavigationInProgress = True
 
         Select Case Direction
-            Case clsEnums.eNavigation.First
+            Case clsEnums.eNavigation.FirstItem
                 GUID_Daten = Functions.GetGUID_Daten_First(_App, "", IsExcludeAddIn)
-            Case clsEnums.eNavigation.Previous
+            Case clsEnums.eNavigation.PrevItem
                 ' With no record loaded there is no ID_Daten to step from, so Previous and Next
                 ' fall back to the first record.
                 If _Beobachtung Is Nothing Then
@@ -597,13 +597,13 @@ Partial Public Class Beobachtung
                 Else
                     GUID_Daten = Functions.GetGUID_Daten_Prev(_App, _Beobachtung.ID_Daten, "", IsExcludeAddIn)
                 End If
-            Case clsEnums.eNavigation.Next
+            Case clsEnums.eNavigation.NextItem
                 If _Beobachtung Is Nothing Then
                     GUID_Daten = Functions.GetGUID_Daten_First(_App, "", IsExcludeAddIn)
                 Else
                     GUID_Daten = Functions.GetGUID_Daten_Next(_App, _Beobachtung.ID_Daten, "", IsExcludeAddIn)
                 End If
-            Case clsEnums.eNavigation.Last
+            Case clsEnums.eNavigation.LastItem
                 GUID_Daten = Functions.GetGUID_Daten_Last(_App, "", IsExcludeAddIn)
         End Select
 

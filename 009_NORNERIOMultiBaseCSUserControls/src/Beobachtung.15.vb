@@ -93,7 +93,7 @@ Partial Public Class Beobachtung
       ' For shrubs and trees, the two count boxes hold flowering and non-flowering counts instead
       ' of male and female counts.
       Select Case _Beobachtung.ID_Kategorie
-        Case eKategorie.Strauch, eKategorie.Baum
+        Case eKategorie.Pflanzen, eKategorie.Pilze
           If IsNumber(txtAnzahlMaennlich.Value) Then .AnzahlBluehend = CInt(txtAnzahlMaennlich.Value) Else .AnzahlBluehend = Nothing
           If IsNumber(txtAnzahlWeiblich.Value) Then .AnzahlNichtBluehend = CInt(txtAnzahlWeiblich.Value) Else .AnzahlNichtBluehend = Nothing
         Case Else
@@ -124,16 +124,16 @@ Partial Public Class Beobachtung
     Dim intID_Kategorie As Integer = _App.NetObjects.ArtData.ArtData(lngID_Art).ID_Kategorie
 
     If IsNumber(txtVerhalten.Value) Then
-      If Not _App.NetObjects.InvalidRefListItems.IsItemValid(eTables.Verhalten, txtVerhalten.Value, intID_Kategorie, intID_Gruppe, lngID_Art, _App.System.Bundesland, strErrorItem) Then lstErrors.Add(strErrorItem)
+      If Not _App.NetObjects.InvalidRefListItems.IsItemValid(eTables.tblVerhalten, txtVerhalten.Value, intID_Kategorie, intID_Gruppe, lngID_Art, _App.System.Bundesland, strErrorItem) Then lstErrors.Add(strErrorItem)
     End If
     If IsNumber(txtNachweistyp.Value) Then
-      If Not _App.NetObjects.InvalidRefListItems.IsItemValid(eTables.Nachweistyp, txtNachweistyp.Value, intID_Kategorie, intID_Gruppe, lngID_Art, _App.System.Bundesland, strErrorItem) Then lstErrors.Add(strErrorItem)
+      If Not _App.NetObjects.InvalidRefListItems.IsItemValid(eTables.tblNachweistyp, txtNachweistyp.Value, intID_Kategorie, intID_Gruppe, lngID_Art, _App.System.Bundesland, strErrorItem) Then lstErrors.Add(strErrorItem)
     End If
     If IsNumber(txtReproduktion.Value) Then
-      If Not _App.NetObjects.InvalidRefListItems.IsItemValid(eTables.Reproduktion, txtReproduktion.Value, intID_Kategorie, intID_Gruppe, lngID_Art, _App.System.Bundesland, strErrorItem) Then lstErrors.Add(strErrorItem)
+      If Not _App.NetObjects.InvalidRefListItems.IsItemValid(eTables.tblReproduktion, txtReproduktion.Value, intID_Kategorie, intID_Gruppe, lngID_Art, _App.System.Bundesland, strErrorItem) Then lstErrors.Add(strErrorItem)
     End If
     If IsNumber(txtEinheit.Value) Then
-      If Not _App.NetObjects.InvalidRefListItems.IsItemValid(eTables.Einheit, txtEinheit.Value, intID_Kategorie, intID_Gruppe, lngID_Art, _App.System.Bundesland, strErrorItem) Then lstErrors.Add(strErrorItem)
+      If Not _App.NetObjects.InvalidRefListItems.IsItemValid(eTables.tblEinheiten, txtEinheit.Value, intID_Kategorie, intID_Gruppe, lngID_Art, _App.System.Bundesland, strErrorItem) Then lstErrors.Add(strErrorItem)
     End If
     If lstErrors.Count = 0 Then
       Return True
@@ -191,7 +191,7 @@ Partial Public Class Beobachtung
           ' Region and source text are passed on to the combo datasets only after a successful
           ' save.
           _App.NetObjects.ComboBoxDatasets.CheckReferenz(_Beobachtung.Region, clsComboBoxDatasets.eComboDatasetTyp.Region)
-          _App.NetObjects.ComboBoxDatasets.CheckReferenz(_Beobachtung.Quelle, clsComboBoxDatasets.eComboDatasetTyp.Quelle_Literatur)
+          _App.NetObjects.ComboBoxDatasets.CheckReferenz(_Beobachtung.Quelle, clsComboBoxDatasets.eComboDatasetTyp.Quelle)
           If DoReloadData Then
             ReloadData(False)
           Else
@@ -232,13 +232,13 @@ Partial Public Class Beobachtung
     _ContextMenu_Art.Show(menuPosition, ToolStripDropDownDirection.BelowLeft)
   End Sub
 
-  Private Sub _ContextMenu_Datum_Opening(sender As Object, e As ComponentModel.CancelEventArgs) Handles _ContextMenu_Datum.Opening
+  Private Sub _ContextMenu_Datum_Opening(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles _ContextMenu_Datum.Opening
     _ContextMenu_Datum.Items(cMenu_Datum_Calender.ToString).Enabled = CanEditBeobachtung
     _ContextMenu_Datum.Items(cMenu_Datum_Delete.ToString).Enabled = CanEditBeobachtung
     _ContextMenu_Datum.Items(cMenu_Datum_Heute.ToString).Enabled = CanEditBeobachtung
   End Sub
 
-  Private Sub _ContextMenu_Allgemein_Opening(sender As Object, e As ComponentModel.CancelEventArgs) Handles _ContextMenu_Allgemein.Opening
+  Private Sub _ContextMenu_Allgemein_Opening(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles _ContextMenu_Allgemein.Opening
     Dim mnu As ToolStripMenuItem
     Dim tsm As ToolStripMenuItem
     Dim CanEdit As Boolean = False
@@ -251,26 +251,26 @@ Partial Public Class Beobachtung
 
     tsm = _ContextMenu_Allgemein.Items(cMenu_Allgemein_Fields.ToString)
     If Not tsm Is Nothing Then
-      mnu = tsm.DropDownItems(eMenuConstants.Bestimmer.ToString)
+      mnu = tsm.DropDownItems(eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Bestimmer.ToString)
       ' Check marks mirror the current field visibility settings.
       mnu.Checked = Optionen.ViewControlSettings.IsBestimmer
-      mnu = tsm.DropDownItems(eMenuConstants.WeitereBeobachter.ToString)
+      mnu = tsm.DropDownItems(eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_WeitereBeobachter.ToString)
       mnu.Checked = Optionen.ViewControlSettings.IsWeitereBeobachter
-      mnu = tsm.DropDownItems(eMenuConstants.Datumsgenauigkeit.ToString)
+      mnu = tsm.DropDownItems(eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Datumsgenauigkeit.ToString)
       mnu.Checked = Optionen.ViewControlSettings.IsDatumsgenauigkeit
-      mnu = tsm.DropDownItems(eMenuConstants.Sammlung.ToString)
+      mnu = tsm.DropDownItems(eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Sammlung.ToString)
       mnu.Checked = Optionen.ViewControlSettings.IsSammlung
-      mnu = tsm.DropDownItems(eMenuConstants.Quelle.ToString)
+      mnu = tsm.DropDownItems(eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Quelle.ToString)
       mnu.Checked = Optionen.ViewControlSettings.IsQuelle
-      mnu = tsm.DropDownItems(eMenuConstants.Herkunft.ToString)
+      mnu = tsm.DropDownItems(eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Herkunft.ToString)
       mnu.Checked = Optionen.ViewControlSettings.IsHerkunft
-      mnu = tsm.DropDownItems(eMenuConstants.Synchronisation.ToString)
+      mnu = tsm.DropDownItems(eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Synchronisation.ToString)
       mnu.Checked = Optionen.ViewControlSettings.IsSynchronisation
-      mnu = tsm.DropDownItems(eMenuConstants.Herausgabe.ToString)
+      mnu = tsm.DropDownItems(eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Herausgabe.ToString)
       mnu.Checked = Optionen.ViewControlSettings.IsHerausgabe
-      mnu = tsm.DropDownItems(eMenuConstants.Verwendung.ToString)
+      mnu = tsm.DropDownItems(eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Verwendung.ToString)
       mnu.Checked = Optionen.ViewControlSettings.IsVerwendung
-      mnu = tsm.DropDownItems(eMenuConstants.Literatur.ToString)
+      mnu = tsm.DropDownItems(eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Literatur.ToString)
       mnu.Checked = Optionen.ViewControlSettings.IsLiteratur
     End If
 
@@ -281,9 +281,9 @@ Partial Public Class Beobachtung
       mnu.Visible = False
       If Not _Beobachtung Is Nothing Then
         Select Case _Beobachtung.ID_AddIn
-          Case clsEnums.eAddIn.Brutbiologie
+          Case clsEnums.eAddInType.Birdbase
             mnu.Visible = True
-          Case clsEnums.eAddIn.Wasserwirtschaft
+          Case clsEnums.eAddInType.BatBase
             mnu.Visible = True
         End Select
       End If
@@ -296,7 +296,7 @@ Partial Public Class Beobachtung
     ' user's LockItems right, and the current lock state decides whether Enable or Disable is
     ' shown.
     If GUID_Daten.Trim <> "" Then
-      CanEdit = _App.UserRights.AllowLockItems And _App.User.HasRights(eUserRights.LockItems, "", "", "")
+      CanEdit = _App.UserRights.AllowLockItems And _App.User.HasRights(eUserRights.eEditLockStatus, "", "", "")
       _ContextMenu_Allgemein.Items(cMenu_Allgemein_Lock_Splitter.ToString).Visible = CanEdit
       _ContextMenu_Allgemein.Items(cMenu_Allgemein_Lock_Enable.ToString).Visible = CanEdit And Not _IsLocked
       _ContextMenu_Allgemein.Items(cMenu_Allgemein_Lock_Disable.ToString).Visible = CanEdit And _IsLocked

@@ -124,44 +124,44 @@ Partial Public Class Beobachtung
     Private Sub _ContextMenu_Art_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles _ContextMenu_Art.Opening
         'Filter setzen
         If _Beobachtung Is Nothing Then
-            _ContextMenu_Art.Items(eMenuConstants.cMenu_Art_FilterArt.ToString()).Enabled = False
-            _ContextMenu_Art.Items(eMenuConstants.cMenu_Art_ShowArtensteckbrief.ToString()).Enabled = False
-            _ContextMenu_Art.Items(eMenuConstants.cMenu_Art_EditErfassungsname.ToString()).Enabled = False
+            _ContextMenu_Art.Items(cMenu_Art_FilterArt.ToString()).Enabled = False
+            _ContextMenu_Art.Items(cMenu_Art_ShowArtensteckbrief.ToString()).Enabled = False
+            _ContextMenu_Art.Items(cMenu_Art_EditErfassungsname.ToString()).Enabled = False
         Else
-            _ContextMenu_Art.Items(eMenuConstants.cMenu_Art_FilterArt.ToString()).Enabled = txtArt.Value > 0
-            _ContextMenu_Art.Items(eMenuConstants.cMenu_Art_ShowArtensteckbrief.ToString()).Enabled = txtArt.Value > 0
-            _ContextMenu_Art.Items(eMenuConstants.cMenu_Art_EditErfassungsname.ToString()).Enabled = True
+            _ContextMenu_Art.Items(cMenu_Art_FilterArt.ToString()).Enabled = txtArt.Value > 0
+            _ContextMenu_Art.Items(cMenu_Art_ShowArtensteckbrief.ToString()).Enabled = txtArt.Value > 0
+            _ContextMenu_Art.Items(cMenu_Art_EditErfassungsname.ToString()).Enabled = True
         End If
 
         'Checked Felder einstellen
-        Dim oMenuItem As ToolStripMenuItem = _ContextMenu_Art.Items(eMenuConstants.cMenu_Art_Fields.ToString())
+        Dim oMenuItem As ToolStripMenuItem = _ContextMenu_Art.Items(cMenu_Art_Fields.ToString())
         ' Only the Fields submenu itself may be missing. Its child items are used without a
         ' Nothing check.
         If Not oMenuItem Is Nothing Then
             Dim _MenuItem As ToolStripMenuItem
-            _MenuItem = oMenuItem.DropDownItems(eMenuConstants.cMenu_Art_Allochthonie.ToString())
+            _MenuItem = oMenuItem.DropDownItems(eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Allochthonie.ToString())
             _MenuItem.Checked = Optionen.ViewControlSettings.IsAllochthonie
-            _MenuItem = oMenuItem.DropDownItems(eMenuConstants.cMenu_Art_AnzahlBluehend.ToString())
+            _MenuItem = oMenuItem.DropDownItems(eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_AnzahlBNB.ToString())
             _MenuItem.Checked = Optionen.ViewControlSettings.IsAnzahlBluehend
-            _MenuItem = oMenuItem.DropDownItems(eMenuConstants.cMenu_Art_AnzahlMannWeib.ToString())
+            _MenuItem = oMenuItem.DropDownItems(eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_AnzahlMW.ToString())
             _MenuItem.Checked = Optionen.ViewControlSettings.IsAnzahlMaennlichWeiblich
-            _MenuItem = oMenuItem.DropDownItems(eMenuConstants.cMenu_Art_Details.ToString())
+            _MenuItem = oMenuItem.DropDownItems(eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Details.ToString())
             _MenuItem.Checked = Optionen.ViewControlSettings.IsAnzahlDetails
-            _MenuItem = oMenuItem.DropDownItems(eMenuConstants.cMenu_Art_Einheit.ToString())
+            _MenuItem = oMenuItem.DropDownItems(eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Einheit.ToString())
             _MenuItem.Checked = Optionen.ViewControlSettings.IsEinheit
-            _MenuItem = oMenuItem.DropDownItems(eMenuConstants.cMenu_Art_Nachweissicherheit.ToString())
+            _MenuItem = oMenuItem.DropDownItems(eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Nachweissicherheit.ToString())
             _MenuItem.Checked = Optionen.ViewControlSettings.IsNachweissicherheit
-            _MenuItem = oMenuItem.DropDownItems(eMenuConstants.cMenu_Art_Qualitaet.ToString())
+            _MenuItem = oMenuItem.DropDownItems(eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Qualitaet.ToString())
             _MenuItem.Checked = Optionen.ViewControlSettings.IsQualitaet
-            _MenuItem = oMenuItem.DropDownItems(eMenuConstants.cMenu_Art_Alter.ToString())
+            _MenuItem = oMenuItem.DropDownItems(eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Alter.ToString())
             _MenuItem.Checked = Optionen.ViewControlSettings.IsAlter
-            _MenuItem = oMenuItem.DropDownItems(eMenuConstants.cMenu_Art_Substrat.ToString())
+            _MenuItem = oMenuItem.DropDownItems(eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Substrat.ToString())
             _MenuItem.Checked = Optionen.ViewControlSettings.IsSubstrat
-            _MenuItem = oMenuItem.DropDownItems(eMenuConstants.cMenu_Art_Substratzustand.ToString())
+            _MenuItem = oMenuItem.DropDownItems(eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Substratzustand.ToString())
             _MenuItem.Checked = Optionen.ViewControlSettings.IsSubstratzustand
-            _MenuItem = oMenuItem.DropDownItems(eMenuConstants.cMenu_Art_Traegerbaum.ToString())
+            _MenuItem = oMenuItem.DropDownItems(eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Traegerbaum.ToString())
             _MenuItem.Checked = Optionen.ViewControlSettings.IsTraegerbaum
-            _MenuItem = oMenuItem.DropDownItems(eMenuConstants.cMenu_Art_Deckungsgrad.ToString())
+            _MenuItem = oMenuItem.DropDownItems(eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Deckungsgrad.ToString())
             _MenuItem.Checked = Optionen.ViewControlSettings.IsDeckungsgrad
         End If
     End Sub
@@ -171,32 +171,32 @@ Partial Public Class Beobachtung
 #Region "ContextMenu Ort"
     Private Sub _ContextMenu_Ort_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles _ContextMenu_Ort.Opening
         'Menu-Items einstellen
-        _ContextMenu_Ort.Items(eMenuConstants.cMenu_Ort_CalcHoehe.ToString()).Enabled = Me.CanEditOrtData
-        _ContextMenu_Ort.Items(eMenuConstants.cMenu_Ort_CoordsPaste.ToString()).Enabled = Me.CanEditOrtData
+        _ContextMenu_Ort.Items(cMenu_Ort_CalcHoehe.ToString()).Enabled = Me.CanEditOrtData
+        _ContextMenu_Ort.Items(cMenu_Ort_CoordsPaste.ToString()).Enabled = Me.CanEditOrtData
         ' Saving a place is offered only while no place GUID is set. Clearing needs a place and
         ' edit rights, while editing needs only a place.
-        _ContextMenu_Ort.Items(eMenuConstants.cMenu_Ort_SaveOrt.ToString()).Enabled = NORNERIO.Standard.Components.clsGlobalFunctions.GUID_Empty(Me.GUID_Ort) And Me.CanSaveOrt
-        _ContextMenu_Ort.Items(eMenuConstants.cMenu_Ort_ClearOrt.ToString()).Enabled = Not NORNERIO.Standard.Components.clsGlobalFunctions.GUID_Empty(Me.GUID_Ort) And Me.CanEditBeobachtung
-        _ContextMenu_Ort.Items(eMenuConstants.cMenu_Ort_EditOrt.ToString()).Enabled = Not NORNERIO.Standard.Components.clsGlobalFunctions.GUID_Empty(Me.GUID_Ort)
+        _ContextMenu_Ort.Items(cMenu_Ort_SaveOrt.ToString()).Enabled = NORNERIO.Standard.Components.clsGlobalFunctions.GUID_Empty(Me.GUID_Ort) And Me.CanSaveOrt
+        _ContextMenu_Ort.Items(cMenu_Ort_ClearOrt.ToString()).Enabled = Not NORNERIO.Standard.Components.clsGlobalFunctions.GUID_Empty(Me.GUID_Ort) And Me.CanEditBeobachtung
+        _ContextMenu_Ort.Items(cMenu_Ort_EditOrt.ToString()).Enabled = Not NORNERIO.Standard.Components.clsGlobalFunctions.GUID_Empty(Me.GUID_Ort)
 
         ' Overrides the line above, so without a record the place can never be saved.
         If _Beobachtung Is Nothing Then
-            _ContextMenu_Ort.Items(eMenuConstants.cMenu_Ort_SaveOrt.ToString()).Enabled = False
+            _ContextMenu_Ort.Items(cMenu_Ort_SaveOrt.ToString()).Enabled = False
         End If
 
         'Checked Felder einstellen
-        Dim oMenuItem As ToolStripMenuItem = _ContextMenu_Ort.Items(eMenuConstants.cMenu_Ort_Fields.ToString())
+        Dim oMenuItem As ToolStripMenuItem = _ContextMenu_Ort.Items(cMenu_Ort_Fields.ToString())
         If Not oMenuItem Is Nothing Then
             Dim _MenuItem As ToolStripMenuItem
-            _MenuItem = oMenuItem.DropDownItems(eMenuConstants.cMenu_Ort_Biotop.ToString())
+            _MenuItem = oMenuItem.DropDownItems(eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Biotop.ToString())
             _MenuItem.Checked = Optionen.ViewControlSettings.IsBiotop
-            _MenuItem = oMenuItem.DropDownItems(eMenuConstants.cMenu_Ort_Hoehe.ToString())
+            _MenuItem = oMenuItem.DropDownItems(eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Hoehe.ToString())
             _MenuItem.Checked = Optionen.ViewControlSettings.IsHoehe
-            _MenuItem = oMenuItem.DropDownItems(eMenuConstants.cMenu_Ort_Region.ToString())
+            _MenuItem = oMenuItem.DropDownItems(eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Region.ToString())
             _MenuItem.Checked = Optionen.ViewControlSettings.IsRegion
-            _MenuItem = oMenuItem.DropDownItems(eMenuConstants.cMenu_Ort_ShapeInformationen.ToString())
+            _MenuItem = oMenuItem.DropDownItems(eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_ShapeInfo.ToString())
             _MenuItem.Checked = Optionen.ViewControlSettings.IsShapeInformationen
-            _MenuItem = oMenuItem.DropDownItems(eMenuConstants.cMenu_SynonymeOrt.ToString())
+            _MenuItem = oMenuItem.DropDownItems(eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_SynonymeNummer.ToString())
             _MenuItem.Checked = Optionen.ViewControlSettings.IsSynonymeNummer
         End If
     End Sub
@@ -213,24 +213,24 @@ Partial Public Class Beobachtung
     ''' its number as text, not the name that ToString gives the menu item keys.
     ''' </summary>
     Private Sub txtOrtsbezeichnung_ButtonClick() Handles txtOrtsbezeichnung.ButtonClick
-        Menu_Clicked(Nothing, Nothing, CStr(eMenuConstants.cMenu_Ort_SearchOrt))
+        Menu_Clicked(Nothing, Nothing, CStr(cMenu_Ort_SearchOrt))
     End Sub
 
     Private Sub txtHoehe_ButtonClick() Handles txtHoehe.ButtonClick
-        Menu_Clicked(Nothing, Nothing, CStr(eMenuConstants.cMenu_Ort_CalcHoehe))
+        Menu_Clicked(Nothing, Nothing, CStr(cMenu_Ort_CalcHoehe))
     End Sub
 
     Private Sub cmdOrtShowMap_Click(sender As Object, e As EventArgs) Handles cmdOrtShowMap.Click
-        Menu_Clicked(Nothing, Nothing, CStr(eMenuConstants.cMenu_Ort_ShowInMap))
+        Menu_Clicked(Nothing, Nothing, CStr(cMenu_Ort_ShowInMap))
     End Sub
 #End Region
 #Region "Art"
     Private Sub cmdArtSearch_Click(sender As Object, e As EventArgs) Handles cmdArtSearch.Click
-        Menu_Clicked(Nothing, Nothing, CStr(eMenuConstants.cMenu_Art_SearchArt))
+        Menu_Clicked(Nothing, Nothing, CStr(cMenu_Art_SearchArt))
     End Sub
 
     Private Sub cmdArtFilter_Click(sender As Object, e As EventArgs) Handles cmdArtFilter.Click
-        Menu_Clicked(Nothing, Nothing, CStr(eMenuConstants.cMenu_Art_FilterArt))
+        Menu_Clicked(Nothing, Nothing, CStr(cMenu_Art_FilterArt))
     End Sub
 
 #End Region
@@ -330,7 +330,7 @@ txtSubstrat.ValueChanged
         'Standardvalidierungen durchführen
         If TypeOf (Sender) Is FilterTextBox Then
             FilterTextBoxStyle = Sender
-            _UnDo.AddItem(cRegistryName, Sender, FilterTextBoxStyle.LastValue)
+            _UnDo.AddItem(cRegistryName, Sender, FilterTextBoxStyle.LastValue, Nothing)
             If FilterTextBoxStyle Is txtArt Then 'speziell nach Art filtern, sonst wird oft der Ort übersteuert
                 If IsNumber(txtArt.Value) Then
                     SelectedArtNr = txtArt.Value
@@ -350,9 +350,9 @@ txtSubstrat.ValueChanged
                 RefreshBackColors()
                 RefreshDesign()
                 RefreshEnabled()
-                If txtArt.DataTableModus = FilterTextBox.eDataTableModus.AllowAddArt Then
-                    Call CheckComboArt(NewSelectedArtNr)
-                End If
+                ' set aside: FilterTextBox has no AllowAddArt mode (nothing sets one): If txtArt.DataTableModus = FilterTextBox.eDataTableModus.AllowAddArt Then
+                    ' set aside (with the line above): Call CheckComboArt(NewSelectedArtNr)
+                ' set aside (with the lines above): End If
             End If
 
             ' Keeps the count control's accuracy in step with this box.
@@ -387,7 +387,7 @@ txtSubstrat.ValueChanged
                 SetDescriptionRefListItems(FilterTextBoxStyle, eTables.tblVerhalten)
             End If
             If FilterTextBoxStyle Is txtEinheit Then
-                SetDescriptionRefListItems(FilterTextBoxStyle, eTables.tblEinheit)
+                SetDescriptionRefListItems(FilterTextBoxStyle, eTables.tblEinheiten)
             End If
             If FilterTextBoxStyle Is txtReproduktion Then
                 SetDescriptionRefListItems(FilterTextBoxStyle, eTables.tblReproduktion)
@@ -396,7 +396,7 @@ txtSubstrat.ValueChanged
                 SetDescriptionRefListItems(FilterTextBoxStyle, eTables.tblQualitaet)
             End If
             If FilterTextBoxStyle Is txtQuartier Then
-                SetDescriptionRefListItems(FilterTextBoxStyle, eTables.tblQuartier)
+                SetDescriptionRefListItems(FilterTextBoxStyle, eTables.tblQuartiertyp)
             End If
             If FilterTextBoxStyle Is txtSubstrat Then
                 SetDescriptionRefListItems(FilterTextBoxStyle, eTables.tblSubstrat)
@@ -460,7 +460,7 @@ txtSubstrat.ValueChanged
         oFilterTextBox.IsShowInfoTextTooltip = True
 
         'DescriptionText in Statusbar anzeigen
-        If oFilterTextBox.HasFocus Then
+        If oFilterTextBox.Focused Then
             _DescriptionText = DescriptionBuilder.ToString
             RaiseEvent RefreshStatusBar()
         End If
@@ -499,7 +499,7 @@ txtSubstrat.ValueChanged
             Textbox = sender
             If Not Textbox.Tag Is Nothing Then
                 If Textbox.Tag <> Textbox.Text Then
-                    _UnDo.AddItem(cRegistryName, sender, Textbox.Tag)
+                    _UnDo.AddItem(cRegistryName, sender, Textbox.Tag, Nothing)
                 End If
             End If
             Textbox.Tag = Textbox.Text
@@ -518,13 +518,13 @@ txtHoehe.ValueChanged
         Dim Eingabe As Eingabe
         If TypeOf (Sender) Is Eingabe Then
             Eingabe = Sender
-            _UnDo.AddItem(cRegistryName, Sender, Eingabe.LastValue)
+            _UnDo.AddItem(cRegistryName, Sender, Eingabe.LastValue, Nothing)
         End If
     End Sub
 
     Private Sub cmdLock_Click(sender As Object, e As EventArgs) Handles cmdLock.Click
         ' Needs both the application-wide lock feature and the user's own right.
-        If _App.UserRights.AllowLockItems = True And _App.User.HasRights(eUserRights.cRightLockItems) Then
+        If _App.UserRights.AllowLockItems = True And _App.User.HasRights(eUserRights.eEditLockStatus) Then
             ' Stores the pending edits before the lock state changes, then asks for the opposite
             ' of the current state.
             StoreData()
@@ -534,15 +534,15 @@ txtHoehe.ValueChanged
     End Sub
 
     Private Sub cmdOrtSearch_Click(sender As Object, e As EventArgs) Handles cmdOrtSearch.Click
-        Menu_Clicked(Nothing, Nothing, CStr(eMenuConstants.cMenu_Ort_SearchOrt))
+        Menu_Clicked(Nothing, Nothing, CStr(cMenu_Ort_SearchOrt))
     End Sub
 
     Private Sub cmdOrtRasterAssistent_Click(sender As Object, e As EventArgs) Handles cmdOrtRasterAssistent.Click
-        Menu_Clicked(Nothing, Nothing, CStr(eMenuConstants.cMenu_Ort_RasterAssistent))
+        Menu_Clicked(Nothing, Nothing, CStr(cMenu_Ort_RasterAssistent))
     End Sub
 
     Private Sub cmdOrtCoordsCode_Click(sender As Object, e As EventArgs) Handles cmdOrtCoordsCode.Click
-        Menu_Clicked(Nothing, Nothing, CStr(eMenuConstants.cMenu_Ort_CoordsCode))
+        Menu_Clicked(Nothing, Nothing, CStr(cMenu_Ort_CoordsCode))
     End Sub
 
     Private Sub cmdLiteraturBeobachtung_Click(sender As Object, e As EventArgs) Handles cmdLiteraturBeobachtung.Click

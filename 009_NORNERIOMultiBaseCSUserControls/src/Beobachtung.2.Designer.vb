@@ -28,7 +28,7 @@ Partial Class Beobachtung
         Me.txtSammlung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtSammlung.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtSammlung.Ticks = 0
-        Me.txtSammlung.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Memory
+        Me.txtSammlung.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtSammlung.Value = ""
         Me.txtSammlung.ValueMember = ""
         Me.txtSammlung.VisibleColumns = CType(resources.GetObject("txtSammlung.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -43,7 +43,7 @@ Partial Class Beobachtung
         Me.txtBestimmer.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtBestimmer.DataFilter = ""
         Me.txtBestimmer.DataTable = Nothing
-        Me.txtBestimmer.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.FilteredDatatable
+        Me.txtBestimmer.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtBestimmer.DisplayMember = ""
         Me.txtBestimmer.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtBestimmer.ExcludeSearchColumns = CType(resources.GetObject("txtBestimmer.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -91,7 +91,7 @@ Partial Class Beobachtung
         Me.txtBestimmer.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBestimmer.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtBestimmer.Ticks = 0
-        Me.txtBestimmer.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Memory
+        Me.txtBestimmer.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtBestimmer.Value = ""
         Me.txtBestimmer.ValueMember = ""
         Me.txtBestimmer.VisibleColumns = CType(resources.GetObject("txtBestimmer.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -151,7 +151,7 @@ Partial Class Beobachtung
         Me.txtHerkunft.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtHerkunft.DataFilter = ""
         Me.txtHerkunft.DataTable = Nothing
-        Me.txtHerkunft.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.FilteredDatatable
+        Me.txtHerkunft.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtHerkunft.DisplayMember = ""
         Me.txtHerkunft.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtHerkunft.ExcludeSearchColumns = CType(resources.GetObject("txtHerkunft.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -199,7 +199,7 @@ Partial Class Beobachtung
         Me.txtHerkunft.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtHerkunft.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtHerkunft.Ticks = 0
-        Me.txtHerkunft.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Memory
+        Me.txtHerkunft.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtHerkunft.Value = ""
         Me.txtHerkunft.ValueMember = ""
         Me.txtHerkunft.VisibleColumns = CType(resources.GetObject("txtHerkunft.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -214,7 +214,7 @@ Partial Class Beobachtung
         Me.txtQuelle.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtQuelle.DataFilter = ""
         Me.txtQuelle.DataTable = Nothing
-        Me.txtQuelle.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.FilteredDatatable
+        Me.txtQuelle.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtQuelle.DisplayMember = ""
         Me.txtQuelle.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtQuelle.ExcludeSearchColumns = CType(resources.GetObject("txtQuelle.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -262,7 +262,7 @@ Partial Class Beobachtung
         Me.txtQuelle.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtQuelle.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtQuelle.Ticks = 0
-        Me.txtQuelle.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.SQLDatabase
+        Me.txtQuelle.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtQuelle.Value = ""
         Me.txtQuelle.ValueMember = ""
         Me.txtQuelle.VisibleColumns = CType(resources.GetObject("txtQuelle.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -277,7 +277,7 @@ Partial Class Beobachtung
         Me.txtBeobachter.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtBeobachter.DataFilter = ""
         Me.txtBeobachter.DataTable = Nothing
-        Me.txtBeobachter.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.FilteredDatatable
+        Me.txtBeobachter.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtBeobachter.DisplayMember = ""
         Me.txtBeobachter.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtBeobachter.ExcludeSearchColumns = CType(resources.GetObject("txtBeobachter.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -325,7 +325,7 @@ Partial Class Beobachtung
         Me.txtBeobachter.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBeobachter.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtBeobachter.Ticks = 0
-        Me.txtBeobachter.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Memory
+        Me.txtBeobachter.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtBeobachter.Value = ""
         Me.txtBeobachter.ValueMember = ""
         Me.txtBeobachter.VisibleColumns = CType(resources.GetObject("txtBeobachter.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -412,7 +412,7 @@ Partial Class Beobachtung
         Me.txtDatum.TextColor = System.Drawing.Color.Black
         Me.txtDatum.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtDatum.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtDatum.Type = NORNERIO.Standard.Controls.Eingabe.eType.[Date]
+        Me.txtDatum.Type = NORNERIO.Standard.Controls.Eingabe.eType.Datum
         Me.txtDatum.Value = ""
         Me.txtDatum.ValueMember = ""
         '
@@ -540,7 +540,7 @@ Partial Class Beobachtung
         Me.txtDeckungsgrad.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtDeckungsgrad.DataFilter = ""
         Me.txtDeckungsgrad.DataTable = Nothing
-        Me.txtDeckungsgrad.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.FilteredDatatable
+        Me.txtDeckungsgrad.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtDeckungsgrad.DisplayMember = ""
         Me.txtDeckungsgrad.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtDeckungsgrad.ExcludeSearchColumns = CType(resources.GetObject("txtDeckungsgrad.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -588,7 +588,7 @@ Partial Class Beobachtung
         Me.txtDeckungsgrad.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtDeckungsgrad.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtDeckungsgrad.Ticks = 0
-        Me.txtDeckungsgrad.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Memory
+        Me.txtDeckungsgrad.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtDeckungsgrad.Value = ""
         Me.txtDeckungsgrad.ValueMember = ""
         Me.txtDeckungsgrad.VisibleColumns = CType(resources.GetObject("txtDeckungsgrad.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -603,7 +603,7 @@ Partial Class Beobachtung
         Me.txtTraegerbaum.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtTraegerbaum.DataFilter = ""
         Me.txtTraegerbaum.DataTable = Nothing
-        Me.txtTraegerbaum.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.FilteredDatatable
+        Me.txtTraegerbaum.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtTraegerbaum.DisplayMember = ""
         Me.txtTraegerbaum.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtTraegerbaum.ExcludeSearchColumns = CType(resources.GetObject("txtTraegerbaum.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -651,7 +651,7 @@ Partial Class Beobachtung
         Me.txtTraegerbaum.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtTraegerbaum.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtTraegerbaum.Ticks = 0
-        Me.txtTraegerbaum.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Memory
+        Me.txtTraegerbaum.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtTraegerbaum.Value = ""
         Me.txtTraegerbaum.ValueMember = ""
         Me.txtTraegerbaum.VisibleColumns = CType(resources.GetObject("txtTraegerbaum.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -675,7 +675,7 @@ Partial Class Beobachtung
         Me.txtSubstratzustand.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtSubstratzustand.DataFilter = ""
         Me.txtSubstratzustand.DataTable = Nothing
-        Me.txtSubstratzustand.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.FilteredDatatable
+        Me.txtSubstratzustand.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtSubstratzustand.DisplayMember = ""
         Me.txtSubstratzustand.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtSubstratzustand.ExcludeSearchColumns = CType(resources.GetObject("txtSubstratzustand.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -723,7 +723,7 @@ Partial Class Beobachtung
         Me.txtSubstratzustand.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtSubstratzustand.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtSubstratzustand.Ticks = 0
-        Me.txtSubstratzustand.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Memory
+        Me.txtSubstratzustand.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtSubstratzustand.Value = ""
         Me.txtSubstratzustand.ValueMember = ""
         Me.txtSubstratzustand.VisibleColumns = CType(resources.GetObject("txtSubstratzustand.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -738,7 +738,7 @@ Partial Class Beobachtung
         Me.txtSubstrat.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtSubstrat.DataFilter = ""
         Me.txtSubstrat.DataTable = Nothing
-        Me.txtSubstrat.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.FilteredDatatable
+        Me.txtSubstrat.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtSubstrat.DisplayMember = ""
         Me.txtSubstrat.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtSubstrat.ExcludeSearchColumns = CType(resources.GetObject("txtSubstrat.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -786,7 +786,7 @@ Partial Class Beobachtung
         Me.txtSubstrat.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtSubstrat.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtSubstrat.Ticks = 0
-        Me.txtSubstrat.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Memory
+        Me.txtSubstrat.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtSubstrat.Value = ""
         Me.txtSubstrat.ValueMember = ""
         Me.txtSubstrat.VisibleColumns = CType(resources.GetObject("txtSubstrat.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -810,7 +810,7 @@ Partial Class Beobachtung
         Me.txtAlter.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtAlter.DataFilter = ""
         Me.txtAlter.DataTable = Nothing
-        Me.txtAlter.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.FilteredDatatable
+        Me.txtAlter.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtAlter.DisplayMember = ""
         Me.txtAlter.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtAlter.ExcludeSearchColumns = CType(resources.GetObject("txtAlter.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -858,7 +858,7 @@ Partial Class Beobachtung
         Me.txtAlter.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAlter.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtAlter.Ticks = 0
-        Me.txtAlter.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Memory
+        Me.txtAlter.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtAlter.Value = ""
         Me.txtAlter.ValueMember = ""
         Me.txtAlter.VisibleColumns = CType(resources.GetObject("txtAlter.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -873,7 +873,7 @@ Partial Class Beobachtung
         Me.txtNachweissicherheit.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtNachweissicherheit.DataFilter = ""
         Me.txtNachweissicherheit.DataTable = Nothing
-        Me.txtNachweissicherheit.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.FilteredDatatable
+        Me.txtNachweissicherheit.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtNachweissicherheit.DisplayMember = ""
         Me.txtNachweissicherheit.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtNachweissicherheit.ExcludeSearchColumns = CType(resources.GetObject("txtNachweissicherheit.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -921,7 +921,7 @@ Partial Class Beobachtung
         Me.txtNachweissicherheit.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtNachweissicherheit.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtNachweissicherheit.Ticks = 0
-        Me.txtNachweissicherheit.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Memory
+        Me.txtNachweissicherheit.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtNachweissicherheit.Value = ""
         Me.txtNachweissicherheit.ValueMember = ""
         Me.txtNachweissicherheit.VisibleColumns = CType(resources.GetObject("txtNachweissicherheit.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -936,7 +936,7 @@ Partial Class Beobachtung
         Me.txtEinheit.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtEinheit.DataFilter = ""
         Me.txtEinheit.DataTable = Nothing
-        Me.txtEinheit.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.FilteredDatatable
+        Me.txtEinheit.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtEinheit.DisplayMember = ""
         Me.txtEinheit.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtEinheit.ExcludeSearchColumns = CType(resources.GetObject("txtEinheit.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))

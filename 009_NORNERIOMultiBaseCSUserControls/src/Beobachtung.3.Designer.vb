@@ -46,7 +46,7 @@ Partial Class Beobachtung
         Me.txtEinheit.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtEinheit.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtEinheit.Ticks = CType(0, Long)
-        Me.txtEinheit.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Label_in_One_Line_as_Button
+        Me.txtEinheit.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtEinheit.Value = ""
         Me.txtEinheit.ValueMember = ""
         Me.txtEinheit.VisibleColumns = CType(resources.GetObject("txtEinheit.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -269,7 +269,7 @@ Partial Class Beobachtung
         Me.txtArtExtended.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtArtExtended.DataFilter = ""
         Me.txtArtExtended.DataTable = Nothing
-        Me.txtArtExtended.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Empty
+        Me.txtArtExtended.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtArtExtended.DisplayMember = ""
         Me.txtArtExtended.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtArtExtended.ExcludeSearchColumns = CType(resources.GetObject("txtArtExtended.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -317,7 +317,7 @@ Partial Class Beobachtung
         Me.txtArtExtended.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtArtExtended.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtArtExtended.Ticks = CType(0, Long)
-        Me.txtArtExtended.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Label_in_One_Line_as_Text
+        Me.txtArtExtended.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Normal
         Me.txtArtExtended.Value = ""
         Me.txtArtExtended.ValueMember = ""
         Me.txtArtExtended.VisibleColumns = CType(resources.GetObject("txtArtExtended.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -359,7 +359,7 @@ Partial Class Beobachtung
         Me.txtGenauigkeitAnzahl.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtGenauigkeitAnzahl.DataFilter = ""
         Me.txtGenauigkeitAnzahl.DataTable = Nothing
-        Me.txtGenauigkeitAnzahl.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Empty
+        Me.txtGenauigkeitAnzahl.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtGenauigkeitAnzahl.DisplayMember = ""
         Me.txtGenauigkeitAnzahl.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtGenauigkeitAnzahl.ExcludeSearchColumns = CType(resources.GetObject("txtGenauigkeitAnzahl.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -407,7 +407,7 @@ Partial Class Beobachtung
         Me.txtGenauigkeitAnzahl.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtGenauigkeitAnzahl.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtGenauigkeitAnzahl.Ticks = CType(0, Long)
-        Me.txtGenauigkeitAnzahl.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Label_in_One_Line_as_Button
+        Me.txtGenauigkeitAnzahl.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtGenauigkeitAnzahl.Value = ""
         Me.txtGenauigkeitAnzahl.ValueMember = ""
         Me.txtGenauigkeitAnzahl.VisibleColumns = CType(resources.GetObject("txtGenauigkeitAnzahl.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -432,7 +432,7 @@ Partial Class Beobachtung
         Me.txtArt.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtArt.DataFilter = ""
         Me.txtArt.DataTable = Nothing
-        Me.txtArt.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Empty
+        Me.txtArt.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtArt.DisplayMember = ""
         Me.txtArt.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtArt.ExcludeSearchColumns = CType(resources.GetObject("txtArt.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -480,7 +480,7 @@ Partial Class Beobachtung
         Me.txtArt.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtArt.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtArt.Ticks = CType(0, Long)
-        Me.txtArt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Label_in_One_Line_as_Button
+        Me.txtArt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtArt.Value = ""
         Me.txtArt.ValueMember = ""
         Me.txtArt.VisibleColumns = CType(resources.GetObject("txtArt.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -495,7 +495,7 @@ Partial Class Beobachtung
         Me.txtQuartier.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtQuartier.DataFilter = ""
         Me.txtQuartier.DataTable = Nothing
-        Me.txtQuartier.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Empty
+        Me.txtQuartier.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtQuartier.DisplayMember = ""
         Me.txtQuartier.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtQuartier.ExcludeSearchColumns = CType(resources.GetObject("txtQuartier.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -543,7 +543,7 @@ Partial Class Beobachtung
         Me.txtQuartier.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtQuartier.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtQuartier.Ticks = CType(0, Long)
-        Me.txtQuartier.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Label_in_One_Line_as_Button
+        Me.txtQuartier.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtQuartier.Value = ""
         Me.txtQuartier.ValueMember = ""
         Me.txtQuartier.VisibleColumns = CType(resources.GetObject("txtQuartier.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -558,7 +558,7 @@ Partial Class Beobachtung
         Me.txtQualitaet.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtQualitaet.DataFilter = ""
         Me.txtQualitaet.DataTable = Nothing
-        Me.txtQualitaet.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Empty
+        Me.txtQualitaet.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtQualitaet.DisplayMember = ""
         Me.txtQualitaet.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtQualitaet.ExcludeSearchColumns = CType(resources.GetObject("txtQualitaet.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -606,7 +606,7 @@ Partial Class Beobachtung
         Me.txtQualitaet.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtQualitaet.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtQualitaet.Ticks = CType(0, Long)
-        Me.txtQualitaet.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Label_in_One_Line_as_Button
+        Me.txtQualitaet.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtQualitaet.Value = ""
         Me.txtQualitaet.ValueMember = ""
         Me.txtQualitaet.VisibleColumns = CType(resources.GetObject("txtQualitaet.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -648,7 +648,7 @@ Partial Class Beobachtung
         Me.txtReproduktion.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtReproduktion.DataFilter = ""
         Me.txtReproduktion.DataTable = Nothing
-        Me.txtReproduktion.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Empty
+        Me.txtReproduktion.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtReproduktion.DisplayMember = ""
         Me.txtReproduktion.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtReproduktion.ExcludeSearchColumns = CType(resources.GetObject("txtReproduktion.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -696,7 +696,7 @@ Partial Class Beobachtung
         Me.txtReproduktion.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtReproduktion.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtReproduktion.Ticks = CType(0, Long)
-        Me.txtReproduktion.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Label_in_One_Line_as_Button
+        Me.txtReproduktion.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtReproduktion.Value = ""
         Me.txtReproduktion.ValueMember = ""
         Me.txtReproduktion.VisibleColumns = CType(resources.GetObject("txtReproduktion.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -711,7 +711,7 @@ Partial Class Beobachtung
         Me.txtVerhalten.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtVerhalten.DataFilter = ""
         Me.txtVerhalten.DataTable = Nothing
-        Me.txtVerhalten.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Empty
+        Me.txtVerhalten.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtVerhalten.DisplayMember = ""
         Me.txtVerhalten.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtVerhalten.ExcludeSearchColumns = CType(resources.GetObject("txtVerhalten.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -759,7 +759,7 @@ Partial Class Beobachtung
         Me.txtVerhalten.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtVerhalten.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtVerhalten.Ticks = CType(0, Long)
-        Me.txtVerhalten.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Label_in_One_Line_as_Button
+        Me.txtVerhalten.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtVerhalten.Value = ""
         Me.txtVerhalten.ValueMember = ""
         Me.txtVerhalten.VisibleColumns = CType(resources.GetObject("txtVerhalten.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -774,7 +774,7 @@ Partial Class Beobachtung
         Me.txtNachweistyp.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtNachweistyp.DataFilter = ""
         Me.txtNachweistyp.DataTable = Nothing
-        Me.txtNachweistyp.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Empty
+        Me.txtNachweistyp.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtNachweistyp.DisplayMember = ""
         Me.txtNachweistyp.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtNachweistyp.ExcludeSearchColumns = CType(resources.GetObject("txtNachweistyp.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -822,7 +822,7 @@ Partial Class Beobachtung
         Me.txtNachweistyp.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtNachweistyp.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtNachweistyp.Ticks = CType(0, Long)
-        Me.txtNachweistyp.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Label_in_One_Line_as_Button
+        Me.txtNachweistyp.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtNachweistyp.Value = ""
         Me.txtNachweistyp.ValueMember = ""
         Me.txtNachweistyp.VisibleColumns = CType(resources.GetObject("txtNachweistyp.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -842,7 +842,7 @@ Partial Class Beobachtung
         Me.Anzahl.AnzahlMax = Nothing
         Me.Anzahl.AnzahlMin = Nothing
         Me.Anzahl.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.Anzahl.ID_GenauigkeitAnzahl = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eGenauigkeit_Anzahl.Unbekannt
+        Me.Anzahl.ID_GenauigkeitAnzahl = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eGenauigkeit_Anzahl.Keine_Angaben
         Me.Anzahl.IsButtonEnabled = True
         Me.Anzahl.IsReadOnly = False
         Me.Anzahl.IsShowActiveField = False

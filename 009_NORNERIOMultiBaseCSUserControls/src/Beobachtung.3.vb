@@ -69,11 +69,11 @@ Partial Public Class Beobachtung
     Private ReadOnly Property SearchOrte() As frmSearchOrte
         Get
             If _frmSearchOrte Is Nothing Then
-                If Me.Application.Objects.Exists(clsApplication_Objects.eObjects.frmSearchOrte) = False Then
+                If Me.Application.Objects.Exists(clsApplication_Objects.eObjects.SearchOrt) = False Then
                     Dim _SearchOrte As New frmSearchOrte(Application, "", "")
-                    Me.Application.Objects.AddObject(clsApplication_Objects.eObjects.frmSearchOrte, _SearchOrte)
+                    Me.Application.Objects.AddObject(clsApplication_Objects.eObjects.SearchOrt, _SearchOrte)
                 End If
-                _frmSearchOrte = Me.Application.Objects.GetObject(clsApplication_Objects.eObjects.frmSearchOrte)
+                _frmSearchOrte = Me.Application.Objects.GetObject(clsApplication_Objects.eObjects.SearchOrt)
             End If
             ' These filters are applied on every access, so changes made through the shared
             ' instance elsewhere do not carry over to this control.
@@ -170,7 +170,7 @@ Partial Public Class Beobachtung
             'Tests
             If _Beobachtung Is Nothing Then Return False
             ' A record is new only when it has a category and no GUID_Daten yet.
-            If _Beobachtung.ID_Kategorie = clsEnums.eKategorie.Nothing Then Return False
+            If _Beobachtung.ID_Kategorie = clsEnums.eKategorie.Alle Then Return False
 
 
             'Prüfung News
@@ -266,14 +266,14 @@ Partial Public Class Beobachtung
             If _Beobachtung Is Nothing Then Return False
 
             'Bei AccessServer: Darf alle löschen
-            If _App.Database.DBMS = Enums.eDBMS.AK_AccessServer Then Return True
+            ' set aside: eDBMS has no AK_AccessServer: If _App.Database.DBMS = Enums.eDBMS.AK_AccessServer Then Return True
             ' For this DBMS too, the call returns before the owner delete right and the lock
             ' checks.
-            If _App.Database.DBMS = Enums.eDBMS.AK_MeSSAGE Then Return True
+            ' set aside: eDBMS has no AK_MeSSAGE: If _App.Database.DBMS = Enums.eDBMS.AK_MeSSAGE Then Return True
 
             ' Both the owner delete right and CanEditBeobachtung must pass, so a locked or
             ' write-protected record cannot be deleted here.
-            If _App.User.HasRights(clsEnums.eUserRights.DeleteOwnerData, _Beobachtung.GUID_User) = False Then Return False
+            If _App.User.HasRights(clsEnums.eUserRights.eDelete, _Beobachtung.GUID_User) = False Then Return False
 
             'Test Sperrungen
             If CanEditBeobachtung = False Then Return False
@@ -291,20 +291,20 @@ Partial Public Class Beobachtung
             If _Beobachtung Is Nothing Then Return False
             ' Records without a category, records from an AddIn, and records belonging to a group
             ' are read-only whatever the user's rights.
-            If _Beobachtung.ID_Kategorie = clsEnums.eKategorie.Nothing Then Return False
+            If _Beobachtung.ID_Kategorie = clsEnums.eKategorie.Alle Then Return False
             If _Beobachtung.ID_AddIn > 0 Then Return False
             If _Beobachtung.GUID_Group.Trim <> "" Then Return False
             If _App.CanEditFileDataBase = False Then Return False
 
             'Neudatensatz
-            If Beobachtung_IsNew = True Then Return _App.User.HasRights(clsEnums.eUserRights.NewOwnerData)
+            If Beobachtung_IsNew = True Then Return _App.User.HasRights(clsEnums.eUserRights.eAddNew)
             ' Reached only for saved records. New ones have already returned on the NewOwnerData
             ' right, so write protection and the lock never block editing a new observation.
             If IsWriteProtected = True Then Return False
             If IsLocked = True Then Return False
 
             ' The change right depends on both the owning user and the origin of the record.
-            Return _App.User.HasRights(clsEnums.eUserRights.ChangeOwnerData, _Beobachtung.GUID_User, "", _Beobachtung.GUID_Herkunft)
+            Return _App.User.HasRights(clsEnums.eUserRights.eEdit, _Beobachtung.GUID_User, "", _Beobachtung.GUID_Herkunft)
         End Get
     End Property
     Public ReadOnly Property NavigationInProgress As Boolean
@@ -393,30 +393,30 @@ Partial Public Class Beobachtung
     End Property
 
     Public Function BookmarkAddList(BookmarkList As String) As Boolean
-        Return _App.User.UserSettings.BookmarksAddText(BookmarkList, clsEnums.eBookmarkEntity.GUID_Daten)
+        Return _App.User.UserSettings.BookmarksAddText(BookmarkList, clsEnums.eBookmarkEntity.Beobachtungen)
     End Function
     Public Function BookmarkAdd(GUID_Daten As String) As Boolean
         ' GUIDs are normalised with FormatGUID_Std so that adds, removes, lookups and navigation
         ' use the same key format.
-        Return _App.User.UserSettings.BookmarkAdd(FormatGUID_Std(GUID_Daten), clsEnums.eBookmarkEntity.GUID_Daten)
+        Return _App.User.UserSettings.BookmarkAdd(FormatGUID_Std(GUID_Daten), clsEnums.eBookmarkEntity.Beobachtungen)
     End Function
     Public Function BookmarkRemove(GUID_Daten As String) As Boolean
-        Return _App.User.UserSettings.BookmarkRemove(FormatGUID_Std(GUID_Daten), clsEnums.eBookmarkEntity.GUID_Daten)
+        Return _App.User.UserSettings.BookmarkRemove(FormatGUID_Std(GUID_Daten), clsEnums.eBookmarkEntity.Beobachtungen)
     End Function
     Public Function BookmarksClear() As Boolean
-        Return _App.User.UserSettings.BookmarksClear(clsEnums.eBookmarkEntity.GUID_Daten)
+        Return _App.User.UserSettings.BookmarksClear(clsEnums.eBookmarkEntity.Beobachtungen)
     End Function
     Public ReadOnly Property BookmarkList() As String
         Get
 
-            Return _App.User.UserSettings.BookmarksText(clsEnums.eBookmarkEntity.GUID_Daten)
+            Return _App.User.UserSettings.BookmarksText(clsEnums.eBookmarkEntity.Beobachtungen)
         End Get
 
     End Property
     Public ReadOnly Property BookmarkCountBookmarks() As Integer
         Get
 
-            Return _App.User.UserSettings.BookmarksList(clsEnums.eBookmarkEntity.GUID_Daten).Count
+            Return _App.User.UserSettings.BookmarksList(clsEnums.eBookmarkEntity.Beobachtungen).Count
         End Get
 
     End Property
@@ -425,15 +425,15 @@ Partial Public Class Beobachtung
             If _App Is Nothing Then Return False
             ' The lookup key must be formatted the same way as when adding, otherwise an existing
             ' bookmark is not found.
-            Return _App.User.UserSettings.BookmarksList(clsEnums.eBookmarkEntity.GUID_Daten).ContainsKey(FormatGUID_Std(GUID_Daten))
+            Return _App.User.UserSettings.BookmarksList(clsEnums.eBookmarkEntity.Beobachtungen).ContainsKey(FormatGUID_Std(GUID_Daten))
         End Get
         Set(ByVal value As Boolean)
             If _App Is Nothing Then Return
 
             If value = True Then
-                _App.User.UserSettings.BookmarkAdd(FormatGUID_Std(GUID_Daten), clsEnums.eBookmarkEntity.GUID_Daten)
+                _App.User.UserSettings.BookmarkAdd(FormatGUID_Std(GUID_Daten), clsEnums.eBookmarkEntity.Beobachtungen)
             Else
-                _App.User.UserSettings.BookmarkRemove(FormatGUID_Std(GUID_Daten), clsEnums.eBookmarkEntity.GUID_Daten)
+                _App.User.UserSettings.BookmarkRemove(FormatGUID_Std(GUID_Daten), clsEnums.eBookmarkEntity.Beobachtungen)
             End If
 
             'Hintergrund neu setzen
@@ -441,16 +441,16 @@ Partial Public Class Beobachtung
         End Set
     End Property
     Public Function NextBookmark(GUID_Daten As String) As String
-        Return _App.User.UserSettings.BookmarkNext(FormatGUID_Std(GUID_Daten), clsEnums.eBookmarkEntity.GUID_Daten)
+        Return _App.User.UserSettings.BookmarkNext(FormatGUID_Std(GUID_Daten), clsEnums.eBookmarkEntity.Beobachtungen)
     End Function
     Public Function PrevBookmark(GUID_Daten As String) As String
-        Return _App.User.UserSettings.BookmarkPrev(FormatGUID_Std(GUID_Daten), clsEnums.eBookmarkEntity.GUID_Daten)
+        Return _App.User.UserSettings.BookmarkPrev(FormatGUID_Std(GUID_Daten), clsEnums.eBookmarkEntity.Beobachtungen)
     End Function
     Public Function FirstBookmark() As String
-        Return _App.User.UserSettings.BookmarkFirst(clsEnums.eBookmarkEntity.GUID_Daten)
+        Return _App.User.UserSettings.BookmarkFirst(clsEnums.eBookmarkEntity.Beobachtungen)
     End Function
     Public Function LastBookmark() As String
-        Return _App.User.UserSettings.BookmarkLast(clsEnums.eBookmarkEntity.GUID_Daten)
+        Return _App.User.UserSettings.BookmarkLast(clsEnums.eBookmarkEntity.Beobachtungen)
     End Function
 #End Region
 
@@ -568,13 +568,13 @@ Partial Public Class Beobachtung
                 ' Styles are cleared first, so a repeated InitControl starts from an empty style
                 ' list.
                 .ClearStyles()
-                .AddStyle("ID_TaxaStatus", clsEnums.eTaxaStatus.ungültig, Nothing, FontStyle.Strikeout)
-                .AddStyle("ID_TaxaStatus", clsEnums.eTaxaStatus.NameVariant, Nothing, FontStyle.Italic)
+                .AddStyle("ID_TaxaStatus", clsEnums.eTaxaStatus.TaxaUngueltig, Nothing, FontStyle.Strikeout)
+                .AddStyle("ID_TaxaStatus", clsEnums.eTaxaStatus.TaxaSynonym, Nothing, FontStyle.Italic)
             End With
             With txtArtExtended
                 .ClearStyles()
-                .AddStyle("ID_TaxaStatus", clsEnums.eTaxaStatus.ungültig, Nothing, FontStyle.Strikeout)
-                .AddStyle("ID_TaxaStatus", clsEnums.eTaxaStatus.NameVariant, Nothing, FontStyle.Italic)
+                .AddStyle("ID_TaxaStatus", clsEnums.eTaxaStatus.TaxaUngueltig, Nothing, FontStyle.Strikeout)
+                .AddStyle("ID_TaxaStatus", clsEnums.eTaxaStatus.TaxaSynonym, Nothing, FontStyle.Italic)
             End With
         End If
 

@@ -70,7 +70,7 @@ Partial Class Beobachtung
     Me.txtSynonymeNummer.TextActiveBackColor = System.Drawing.Color.White
     Me.txtSynonymeNummer.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
     Me.txtSynonymeNummer.TextBackColor = System.Drawing.Color.White
-    Me.txtSynonymeNummer.TextBorderColor = New System.Nullable(Of System.Drawing.Color)
+    Me.txtSynonymeNummer.TextBorderColor = Nothing
     Me.txtSynonymeNummer.TextColor = System.Drawing.Color.Black
     Me.txtSynonymeNummer.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtSynonymeNummer.TextReadOnlyColor = System.Drawing.Color.Black
@@ -146,7 +146,7 @@ Partial Class Beobachtung
     Me.txtShapeInfo.TextActiveBackColor = System.Drawing.Color.White
     Me.txtShapeInfo.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
     Me.txtShapeInfo.TextBackColor = System.Drawing.Color.White
-    Me.txtShapeInfo.TextBorderColor = New System.Nullable(Of System.Drawing.Color)
+    Me.txtShapeInfo.TextBorderColor = Nothing
     Me.txtShapeInfo.TextColor = System.Drawing.Color.Black
     Me.txtShapeInfo.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtShapeInfo.TextReadOnlyColor = System.Drawing.Color.Black
@@ -222,7 +222,7 @@ Partial Class Beobachtung
     Me.txtLAEA.TextActiveBackColor = System.Drawing.Color.White
     Me.txtLAEA.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
     Me.txtLAEA.TextBackColor = System.Drawing.Color.White
-    Me.txtLAEA.TextBorderColor = New System.Nullable(Of System.Drawing.Color)
+    Me.txtLAEA.TextBorderColor = Nothing
     Me.txtLAEA.TextColor = System.Drawing.Color.Black
     Me.txtLAEA.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtLAEA.TextReadOnlyColor = System.Drawing.Color.Black
@@ -289,7 +289,7 @@ Partial Class Beobachtung
     Me.txtMTB.TextActiveBackColor = System.Drawing.Color.White
     Me.txtMTB.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
     Me.txtMTB.TextBackColor = System.Drawing.Color.White
-    Me.txtMTB.TextBorderColor = New System.Nullable(Of System.Drawing.Color)
+    Me.txtMTB.TextBorderColor = Nothing
     Me.txtMTB.TextColor = System.Drawing.Color.Black
     Me.txtMTB.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtMTB.TextReadOnlyColor = System.Drawing.Color.Black
@@ -356,7 +356,7 @@ Partial Class Beobachtung
     Me.txtY.TextActiveBackColor = System.Drawing.Color.White
     Me.txtY.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
     Me.txtY.TextBackColor = System.Drawing.Color.White
-    Me.txtY.TextBorderColor = New System.Nullable(Of System.Drawing.Color)
+    Me.txtY.TextBorderColor = Nothing
     Me.txtY.TextColor = System.Drawing.Color.Black
     Me.txtY.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtY.TextReadOnlyColor = System.Drawing.Color.Black
@@ -423,7 +423,7 @@ Partial Class Beobachtung
     Me.txtX.TextActiveBackColor = System.Drawing.Color.White
     Me.txtX.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
     Me.txtX.TextBackColor = System.Drawing.Color.White
-    Me.txtX.TextBorderColor = New System.Nullable(Of System.Drawing.Color)
+    Me.txtX.TextBorderColor = Nothing
     Me.txtX.TextColor = System.Drawing.Color.Black
     Me.txtX.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtX.TextReadOnlyColor = System.Drawing.Color.Black
@@ -490,7 +490,7 @@ Partial Class Beobachtung
     Me.txtOrtsbezeichnung.TextActiveBackColor = System.Drawing.Color.White
     Me.txtOrtsbezeichnung.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
     Me.txtOrtsbezeichnung.TextBackColor = System.Drawing.Color.White
-    Me.txtOrtsbezeichnung.TextBorderColor = New System.Nullable(Of System.Drawing.Color)
+    Me.txtOrtsbezeichnung.TextBorderColor = Nothing
     Me.txtOrtsbezeichnung.TextColor = System.Drawing.Color.Black
     Me.txtOrtsbezeichnung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtOrtsbezeichnung.TextReadOnlyColor = System.Drawing.Color.Gray
@@ -557,7 +557,7 @@ Partial Class Beobachtung
     Me.txtHoehe.TextActiveBackColor = System.Drawing.Color.White
     Me.txtHoehe.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
     Me.txtHoehe.TextBackColor = System.Drawing.Color.White
-    Me.txtHoehe.TextBorderColor = New System.Nullable(Of System.Drawing.Color)
+    Me.txtHoehe.TextBorderColor = Nothing
     Me.txtHoehe.TextColor = System.Drawing.Color.Black
     Me.txtHoehe.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtHoehe.TextReadOnlyColor = System.Drawing.Color.Gray
@@ -593,7 +593,7 @@ Partial Class Beobachtung
     Me.tlpOrt.SetColumnSpan(Me.txtBiotop, 3)
     Me.txtBiotop.DataFilter = ""
     Me.txtBiotop.DataTable = Nothing
-    Me.txtBiotop.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Custom
+    Me.txtBiotop.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
     Me.txtBiotop.DisplayMember = ""
     Me.txtBiotop.Dock = System.Windows.Forms.DockStyle.Fill
     Me.txtBiotop.ExcludeSearchColumns = CType(resources.GetObject("txtBiotop.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -636,12 +636,12 @@ Partial Class Beobachtung
     Me.txtBiotop.TagExt = Nothing
     Me.txtBiotop.TextActiveBackColor = System.Drawing.Color.White
     Me.txtBiotop.TextBackColor = System.Drawing.Color.White
-    Me.txtBiotop.TextBorderColor = New System.Nullable(Of System.Drawing.Color)
+    Me.txtBiotop.TextBorderColor = Nothing
     Me.txtBiotop.TextColor = System.Drawing.Color.Black
     Me.txtBiotop.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtBiotop.TextReadOnlyColor = System.Drawing.Color.Black
     Me.txtBiotop.Ticks = CType(0, Long)
-    Me.txtBiotop.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.List
+    Me.txtBiotop.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
     Me.txtBiotop.Value = ""
     Me.txtBiotop.ValueMember = ""
     Me.txtBiotop.VisibleColumns = CType(resources.GetObject("txtBiotop.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -657,7 +657,7 @@ Partial Class Beobachtung
     Me.tlpOrt.SetColumnSpan(Me.txtToleranz, 3)
     Me.txtToleranz.DataFilter = ""
     Me.txtToleranz.DataTable = Nothing
-    Me.txtToleranz.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Custom
+    Me.txtToleranz.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
     Me.txtToleranz.DisplayMember = ""
     Me.txtToleranz.Dock = System.Windows.Forms.DockStyle.Fill
     Me.txtToleranz.ExcludeSearchColumns = CType(resources.GetObject("txtToleranz.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -700,12 +700,12 @@ Partial Class Beobachtung
     Me.txtToleranz.TagExt = Nothing
     Me.txtToleranz.TextActiveBackColor = System.Drawing.Color.White
     Me.txtToleranz.TextBackColor = System.Drawing.Color.White
-    Me.txtToleranz.TextBorderColor = New System.Nullable(Of System.Drawing.Color)
+    Me.txtToleranz.TextBorderColor = Nothing
     Me.txtToleranz.TextColor = System.Drawing.Color.Black
     Me.txtToleranz.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtToleranz.TextReadOnlyColor = System.Drawing.Color.Black
     Me.txtToleranz.Ticks = CType(0, Long)
-    Me.txtToleranz.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.List
+    Me.txtToleranz.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
     Me.txtToleranz.Value = ""
     Me.txtToleranz.ValueMember = ""
     Me.txtToleranz.VisibleColumns = CType(resources.GetObject("txtToleranz.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -765,7 +765,7 @@ Partial Class Beobachtung
     Me.txtRegion.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
     Me.txtRegion.DataFilter = ""
     Me.txtRegion.DataTable = Nothing
-    Me.txtRegion.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Custom
+    Me.txtRegion.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
     Me.txtRegion.DisplayMember = ""
     Me.txtRegion.Dock = System.Windows.Forms.DockStyle.Fill
     Me.txtRegion.ExcludeSearchColumns = CType(resources.GetObject("txtRegion.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -808,7 +808,7 @@ Partial Class Beobachtung
     Me.txtRegion.TagExt = Nothing
     Me.txtRegion.TextActiveBackColor = System.Drawing.Color.White
     Me.txtRegion.TextBackColor = System.Drawing.Color.White
-    Me.txtRegion.TextBorderColor = New System.Nullable(Of System.Drawing.Color)
+    Me.txtRegion.TextBorderColor = Nothing
     Me.txtRegion.TextColor = System.Drawing.Color.Black
   End Sub
 

@@ -14,7 +14,7 @@ Partial Public Class Beobachtung
         Me.txtRegion.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtRegion.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtRegion.Ticks = 0
-        Me.txtRegion.Type = FilterTextBox.eType.Suche
+        Me.txtRegion.Type = FilterTextBox.eType.Entry
         Me.txtRegion.Value = ""
         Me.txtRegion.ValueMember = ""
         Me.txtRegion.VisibleColumns = CType(resources.GetObject("txtRegion.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -141,7 +141,7 @@ Partial Public Class Beobachtung
         Me.GMapViewer.IsShowRaster = False
         Me.GMapViewer.IsShowToolTips = False
         Me.GMapViewer.Location = New System.Drawing.Point(0, 0)
-        Me.GMapViewer.MapFunction = NORNERIO.Standard.GIS.GMapViewer.eMapFunction.Raster_download
+        Me.GMapViewer.MapFunction = NORNERIO.Standard.GIS.GMapViewer.eMapFunction.Pan
         Me.GMapViewer.Name = "GMapViewer"
         Me.GMapViewer.Size = New System.Drawing.Size(515, 92)
         Me.GMapViewer.StatusBarVisible = True
@@ -174,7 +174,7 @@ Partial Public Class Beobachtung
         Me.OverViewMap.Dock = System.Windows.Forms.DockStyle.Fill
         Me.OverViewMap.FileName = ""
         Me.OverViewMap.Fundpunkt_Visible = False
-        Me.OverViewMap.Genauigkeit = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eToleranz_Fundpunktkarte.exakt
+        Me.OverViewMap.Genauigkeit = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eToleranz_Fundpunktkarte.genau_bis_100_m
         Me.OverViewMap.IsShowContextMenu = False
         Me.OverViewMap.IsShowInfos = False
         Me.OverViewMap.IsShowProgressBar = False
@@ -182,12 +182,12 @@ Partial Public Class Beobachtung
         Me.OverViewMap.IsShowRasterInfo = True
         Me.OverViewMap.Legend_Position = New System.Drawing.Point(0, 0)
         Me.OverViewMap.Location = New System.Drawing.Point(10, 10)
-        Me.OverViewMap.MapType = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eMapType.Bundeslandkarte
+        Me.OverViewMap.MapType = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eMapType.Fundpunktkarte
         Me.OverViewMap.MaxLayers = 1
         Me.OverViewMap.Name = "OverViewMap"
         Me.OverViewMap.RasterColor = System.Drawing.Color.Gray
         Me.OverViewMap.RasterSelectionColor = System.Drawing.Color.Red
-        Me.OverViewMap.RasterType = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eRasterType.TK5
+        Me.OverViewMap.RasterType = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eRasterType.TK25
         Me.OverViewMap.RasterWidth = 0.5R
         Me.OverViewMap.SelectionColor = System.Drawing.Color.Red
         Me.OverViewMap.Size = New System.Drawing.Size(495, 72)

@@ -14,113 +14,113 @@ Partial Public Class Beobachtung
         Dim bState As Boolean
 
         Select Case nField
-            Case eMenuConstants.mnuContextMenuBeobachtung_Bestimmer
+            Case eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Bestimmer
                 ' Each case flips one setting and keeps its new value in bState; True means the
                 ' field is now shown.
                 Me.Optionen.ViewControlSettings.IsBestimmer = Not Me.Optionen.ViewControlSettings.IsBestimmer
                 bState = Me.Optionen.ViewControlSettings.IsBestimmer
 
-            Case eMenuConstants.mnuContextMenuBeobachtung_WeitereBeobachter
+            Case eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_WeitereBeobachter
                 Me.Optionen.ViewControlSettings.IsWeitereBeobachter = Not Me.Optionen.ViewControlSettings.IsWeitereBeobachter
                 bState = Me.Optionen.ViewControlSettings.IsWeitereBeobachter
 
-            Case eMenuConstants.mnuContextMenuBeobachtung_Beobachter_Datumsgenauigkeit
+            Case eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Datumsgenauigkeit
                 Me.Optionen.ViewControlSettings.IsDatumsgenauigkeit = Not Me.Optionen.ViewControlSettings.IsDatumsgenauigkeit
                 bState = Me.Optionen.ViewControlSettings.IsDatumsgenauigkeit
 
-            Case eMenuConstants.mnuContextMenuBeobachtung_Sammlung
+            Case eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Sammlung
                 Me.Optionen.ViewControlSettings.IsSammlung = Not Me.Optionen.ViewControlSettings.IsSammlung
                 bState = Me.Optionen.ViewControlSettings.IsSammlung
 
-            Case eMenuConstants.mnuContextMenuBeobachtung_Quelle
+            Case eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Quelle
                 Me.Optionen.ViewControlSettings.IsQuelle = Not Me.Optionen.ViewControlSettings.IsQuelle
                 bState = Me.Optionen.ViewControlSettings.IsQuelle
 
-            Case eMenuConstants.mnuContextMenuBeobachtung_Herkunft
+            Case eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Herkunft
                 Me.Optionen.ViewControlSettings.IsHerkunft = Not Me.Optionen.ViewControlSettings.IsHerkunft
                 bState = Me.Optionen.ViewControlSettings.IsHerkunft
 
-            Case eMenuConstants.mnuContextMenuBeobachtung_Synchronisation
+            Case eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Synchronisation
                 Me.Optionen.ViewControlSettings.IsSynchronisation = Not Me.Optionen.ViewControlSettings.IsSynchronisation
                 bState = Me.Optionen.ViewControlSettings.IsSynchronisation
 
-            Case eMenuConstants.mnuContextMenuBeobachtung_Herausgabe
+            Case eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Herausgabe
                 Me.Optionen.ViewControlSettings.IsHerausgabe = Not Me.Optionen.ViewControlSettings.IsHerausgabe
                 bState = Me.Optionen.ViewControlSettings.IsHerausgabe
 
-            Case eMenuConstants.mnuContextMenuBeobachtung_Verwendung
+            Case eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Verwendung
                 Me.Optionen.ViewControlSettings.IsVerwendung = Not Me.Optionen.ViewControlSettings.IsVerwendung
                 bState = Me.Optionen.ViewControlSettings.IsVerwendung
 
-            Case eMenuConstants.mnuContextMenuBeobachtung_Literatur
+            Case eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Literatur
                 Me.Optionen.ViewControlSettings.IsLiteratur = Not Me.Optionen.ViewControlSettings.IsLiteratur
                 bState = Me.Optionen.ViewControlSettings.IsLiteratur
 
-            Case eMenuConstants.mnuContextMenuBeobachtung_Hoehe
+            Case eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Hoehe
                 Me.Optionen.ViewControlSettings.IsHoehe = Not Me.Optionen.ViewControlSettings.IsHoehe
                 bState = Me.Optionen.ViewControlSettings.IsHoehe
 
-            Case eMenuConstants.mnuContextMenuBeobachtung_ShapeInformationen
+            Case eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_ShapeInfo
                 Me.Optionen.ViewControlSettings.IsShapeInformationen = Not Me.Optionen.ViewControlSettings.IsShapeInformationen
                 bState = Me.Optionen.ViewControlSettings.IsShapeInformationen
 
-            Case eMenuConstants.mnuContextMenuBeobachtung_SynonymeNummer
+            Case eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_SynonymeNummer
                 Me.Optionen.ViewControlSettings.IsSynonymeNummer = Not Me.Optionen.ViewControlSettings.IsSynonymeNummer
                 bState = Me.Optionen.ViewControlSettings.IsSynonymeNummer
 
-            Case eMenuConstants.mnuContextMenuBeobachtung_Region
+            Case eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Region
                 Me.Optionen.ViewControlSettings.IsRegion = Not Me.Optionen.ViewControlSettings.IsRegion
                 bState = Me.Optionen.ViewControlSettings.IsRegion
 
-            Case eMenuConstants.mnuContextMenuBeobachtung_Biotop
+            Case eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Biotop
                 Me.Optionen.ViewControlSettings.IsBiotop = Not Me.Optionen.ViewControlSettings.IsBiotop
                 bState = Me.Optionen.ViewControlSettings.IsBiotop
 
-            Case eMenuConstants.mnuContextMenuBeobachtung_Allochthonie
+            Case eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Allochthonie
                 Me.Optionen.ViewControlSettings.IsAllochthonie = Not Me.Optionen.ViewControlSettings.IsAllochthonie
                 bState = Me.Optionen.ViewControlSettings.IsAllochthonie
 
-            Case eMenuConstants.mnuContextMenuBeobachtung_AnzahlBluehend
+            Case eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_AnzahlBNB
                 Me.Optionen.ViewControlSettings.IsAnzahlBluehend = Not Me.Optionen.ViewControlSettings.IsAnzahlBluehend
                 bState = Me.Optionen.ViewControlSettings.IsAnzahlBluehend
 
-            Case eMenuConstants.mnuContextMenuBeobachtung_AnzahlMaennWeib
+            Case eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_AnzahlMW
                 Me.Optionen.ViewControlSettings.IsAnzahlMaennlichWeiblich = Not Me.Optionen.ViewControlSettings.IsAnzahlMaennlichWeiblich
                 bState = Me.Optionen.ViewControlSettings.IsAnzahlMaennlichWeiblich
 
-            Case eMenuConstants.mnuContextMenuBeobachtung_AnzahlDetails
+            Case eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Details
                 Me.Optionen.ViewControlSettings.IsAnzahlDetails = Not Me.Optionen.ViewControlSettings.IsAnzahlDetails
                 bState = Me.Optionen.ViewControlSettings.IsAnzahlDetails
 
-            Case eMenuConstants.mnuContextMenuBeobachtung_Einheit
+            Case eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Einheit
                 Me.Optionen.ViewControlSettings.IsEinheit = Not Me.Optionen.ViewControlSettings.IsEinheit
                 bState = Me.Optionen.ViewControlSettings.IsEinheit
 
-            Case eMenuConstants.mnuContextMenuBeobachtung_Nachweissicherheit
+            Case eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Nachweissicherheit
                 Me.Optionen.ViewControlSettings.IsNachweissicherheit = Not Me.Optionen.ViewControlSettings.IsNachweissicherheit
                 bState = Me.Optionen.ViewControlSettings.IsNachweissicherheit
 
-            Case eMenuConstants.mnuContextMenuBeobachtung_Qualitaet
+            Case eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Qualitaet
                 Me.Optionen.ViewControlSettings.IsQualitaet = Not Me.Optionen.ViewControlSettings.IsQualitaet
                 bState = Me.Optionen.ViewControlSettings.IsQualitaet
 
-            Case eMenuConstants.mnuContextMenuBeobachtung_Alter
+            Case eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Alter
                 Me.Optionen.ViewControlSettings.IsAlter = Not Me.Optionen.ViewControlSettings.IsAlter
                 bState = Me.Optionen.ViewControlSettings.IsAlter
 
-            Case eMenuConstants.mnuContextMenuBeobachtung_Substrat
+            Case eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Substrat
                 Me.Optionen.ViewControlSettings.IsSubstrat = Not Me.Optionen.ViewControlSettings.IsSubstrat
                 bState = Me.Optionen.ViewControlSettings.IsSubstrat
 
-            Case eMenuConstants.mnuContextMenuBeobachtung_Substratzustand
+            Case eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Substratzustand
                 Me.Optionen.ViewControlSettings.IsSubstratzustand = Not Me.Optionen.ViewControlSettings.IsSubstratzustand
                 bState = Me.Optionen.ViewControlSettings.IsSubstratzustand
 
-            Case eMenuConstants.mnuContextMenuBeobachtung_Traegerbaum
+            Case eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Traegerbaum
                 Me.Optionen.ViewControlSettings.IsTraegerbaum = Not Me.Optionen.ViewControlSettings.IsTraegerbaum
                 bState = Me.Optionen.ViewControlSettings.IsTraegerbaum
 
-            Case eMenuConstants.mnuContextMenuBeobachtung_Deckungsgrad
+            Case eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Deckungsgrad
                 Me.Optionen.ViewControlSettings.IsDeckungsgrad = Not Me.Optionen.ViewControlSettings.IsDeckungsgrad
                 bState = Me.Optionen.ViewControlSettings.IsDeckungsgrad
 
@@ -147,10 +147,10 @@ Partial Public Class Beobachtung
         ' Literatur and ShapeInformationen need their own refresh after the common path. The shape
         ' data is only reloaded when the field is now visible.
         Select Case nField
-            Case eMenuConstants.mnuContextMenuBeobachtung_Literatur
+            Case eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Literatur
                 RefreshDataLiteratur()
 
-            Case eMenuConstants.mnuContextMenuBeobachtung_ShapeInformationen
+            Case eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_ShapeInfo
                 If Me.Optionen.ViewControlSettings.IsShapeInformationen Then
                     RefreshDataFundpunkt(0, 0)
                 End If
@@ -188,7 +188,7 @@ Partial Public Class Beobachtung
 
         ' Menu item tags must hold the integer value of an eMenuConstants member to reach a case.
         Select Case CInt(objTag)
-            Case eMenuConstants.btnDatumHeute
+            Case cMenu_Datum_Heute
                 If CanEditBeobachtung Then
                     txtDatum.Value = Now.Date.ToString("dd.MM.yyyy")
                     ' The month has no leading zero: month 3 of year Y is written as "3/Y". The
@@ -196,68 +196,68 @@ Partial Public Class Beobachtung
                     txtMonat.Value = Now.Month & "/" & Now.Year
                 End If
 
-            Case eMenuConstants.btnDatumWer
+            Case cMenu_Datum_Calender
                 If CanEditBeobachtung Then
                     ShowDatePicker()
                 End If
 
-            Case eMenuConstants.btnDatumLoeschen
+            Case cMenu_Datum_Delete
                 If CanEditBeobachtung Then
                     ' Only the date is cleared; txtMonat keeps its previous value.
                     txtDatum.Value = ""
                 End If
 
 
-            Case eMenuConstants.cmnuCopyGUIDDaten
+            Case cMenu_Allgemein_CopyGUIDDaten
                 ' Clear runs before the record check in every copy command. With no record, an
                 ' empty GUID or an unmatched AddIn, the clipboard is left empty rather than
                 ' holding an older value.
                 Clipboard.Clear()
                 If _Beobachtung IsNot Nothing Then Clipboard.SetText(CStr(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.GUID_Daten, "")))
 
-            Case eMenuConstants.cmnuCopyIDDaten
+            Case cMenu_Allgemein_CopyIDDaten
                 Clipboard.Clear()
                 If _Beobachtung IsNot Nothing Then Clipboard.SetText(CStr(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.ID_Daten, "")))
 
-            Case eMenuConstants.cmnuCopyIDRing
+            Case cMenu_Allgemein_CopyRingnummer
                 Clipboard.Clear()
                 If _Beobachtung IsNot Nothing Then
                     ' Ringfunde copies Ringnummer and Farbringe copies RingnummerText. Any other
                     ' AddIn copies nothing.
                     Select Case _Beobachtung.AddIn
-                        Case eAddInType.Ringfunde
+                        Case eAddInType.Birdbase
                             Clipboard.SetText(CStr(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.Ringnummer, "")))
-                        Case eAddInType.Farbringe
+                        Case eAddInType.BatBase
                             Clipboard.SetText(CStr(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.RingnummerText, "")))
                     End Select
 
                 End If
 
-            Case eMenuConstants.cmnuCopyGUIDBeobachter
+            Case cMenu_Allgemein_CopyGUIDBeobachter
                 Clipboard.Clear()
                 If _Beobachtung IsNot Nothing Then
                     If _Beobachtung.GUID_Beobachter <> "" Then Clipboard.SetText(CStr(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.GUID_Beobachter, "")))
                 End If
 
-            Case eMenuConstants.cmnuCopyGUIDBestimmer
+            Case cMenu_Allgemein_CopyGUIDBestimmer
                 Clipboard.Clear()
                 If _Beobachtung IsNot Nothing Then
                     If _Beobachtung.GUID_Bestimmer <> "" Then Clipboard.SetText(CStr(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.GUID_Bestimmer, "")))
                 End If
 
-            Case eMenuConstants.cmnuCopyGUIDHerkunft
+            Case cMenu_Allgemein_CopyGUIDHerkunft
                 Clipboard.Clear()
                 If _Beobachtung IsNot Nothing Then
                     If _Beobachtung.GUID_Herkunft <> "" Then Clipboard.SetText(CStr(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.GUID_Herkunft, "")))
                 End If
 
-            Case eMenuConstants.cmnuCopyGUIDOrtsdaten
+            Case cMenu_Allgemein_CopyGUIDOrt
                 Clipboard.Clear()
                 If _Beobachtung IsNot Nothing Then
                     If _Beobachtung.GUID_Ort <> "" Then Clipboard.SetText(CStr(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.GUID_Ort, "")))
                 End If
 
-            Case eMenuConstants.cmnuCopyGUIDSammlung
+            Case cMenu_Allgemein_CopyGUIDSammlung
                 Clipboard.Clear()
                 If _Beobachtung IsNot Nothing Then
                     If _Beobachtung.GUID_Sammlung <> "" Then Clipboard.SetText(CStr(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.GUID_Sammlung, "")))
@@ -265,58 +265,58 @@ Partial Public Class Beobachtung
 
 
             'Art
-            Case eMenuConstants.cmnuCopyIDArt
+            Case cMenu_Allgemein_CopyIDArt
                 Clipboard.Clear()
                 If _Beobachtung IsNot Nothing Then Clipboard.SetText(CStr(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.ID_Art, "")))
 
             'Einheit
-            Case eMenuConstants.cmnuCopyIDEinheit
+            Case cMenu_Allgemein_CopyIDEinheit
                 Clipboard.Clear()
                 If _Beobachtung IsNot Nothing Then Clipboard.SetText(CStr(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.ID_Einheit, "")))
 
             'Herausgabegenauigkeit
-            Case eMenuConstants.cmnuCopyIDHerausgabegenauigkeit
+            Case cMenu_Allgemein_CopyIDHerausgabe
                 Clipboard.Clear()
                 If _Beobachtung IsNot Nothing Then Clipboard.SetText(CStr(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.ID_Herausgabegenauigkeit, "")))
 
             'Nachweistyp
-            Case eMenuConstants.cmnuCopyNachweistyp
+            Case cMenu_Allgemein_CopyIDNachweistyp
                 Clipboard.Clear()
                 If _Beobachtung IsNot Nothing Then Clipboard.SetText(CStr(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.ID_Nachweistyp, "")))
 
             'Qualität
-            Case eMenuConstants.cmnuCopyIDQualitaet
+            Case cMenu_Allgemein_CopyIDQualitaet
                 Clipboard.Clear()
                 If _Beobachtung IsNot Nothing Then Clipboard.SetText(CStr(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.ID_Qualitaet, "")))
 
             'Quartiertyp
-            Case eMenuConstants.cmnuCopyIDQuartiertyp
+            Case cMenu_Allgemein_CopyIDQuartier
                 Clipboard.Clear()
                 If _Beobachtung IsNot Nothing Then Clipboard.SetText(CStr(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.ID_Quartiertyp, "")))
 
             'Reproduktion
-            Case eMenuConstants.cmnuCopyIDReproduktion
+            Case cMenu_Allgemein_CopyIDReproduktion
                 Clipboard.Clear()
                 If _Beobachtung IsNot Nothing Then Clipboard.SetText(CStr(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.ID_Reproduktion, "")))
 
             'Toleranz
-            Case eMenuConstants.cmnuCopyIDToleranz
+            Case cMenu_Allgemein_CopyIDToleranz
                 Clipboard.Clear()
                 If _Beobachtung IsNot Nothing Then Clipboard.SetText(CStr(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.ID_Toleranz, "")))
 
             'Verhalten
-            Case eMenuConstants.cmnuCopyIDVerhalten
+            Case cMenu_Allgemein_CopyIDVerhalten
                 Clipboard.Clear()
                 If _Beobachtung IsNot Nothing Then Clipboard.SetText(CStr(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.ID_Verhalten, "")))
 
             'Verwendung
-            Case eMenuConstants.cmnuCopyIDVerwendung
+            Case cMenu_Allgemein_CopyIDVerwendung
                 Clipboard.Clear()
                 If _Beobachtung IsNot Nothing Then Clipboard.SetText(CStr(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.ID_Verwendung, "")))
 
 
             '==> Orte
-            Case eMenuConstants.btnZeigeFundInKarte
+            Case cMenu_Ort_ShowInMap
                 ' The location GUID is passed only when it is set. Otherwise "" is sent with the
                 ' same coordinates. The map is editable only when both the record and the location
                 ' data may be edited.
@@ -327,33 +327,33 @@ Partial Public Class Beobachtung
                     RaiseEvent ShowInMap(_Fundpunkt.X, _Fundpunkt.Y, "", CanEditOrtData And CanEditBeobachtung)
                 End If
 
-            Case eMenuConstants.btnOrtDestroy_Shape_Aktinia
+            Case cMenu_Ort_Map_Dateibasiert
                 ' The map type is stored before MapTypeChanged is raised, so handlers that read
                 ' Optionen see the new type.
-                Me.Optionen.LocalizationSettings.MapType = eMapTypes.aktinia
+                Me.Optionen.LocalizationSettings.MapType = eMapTypes.Images
                 Me.Optionen.Store()
 
                 RaiseEvent MapTypeChanged()
 
-            Case eMenuConstants.btnOrtDestroy_Shape_Openstreetmap
-                Me.Optionen.LocalizationSettings.MapType = eMapTypes.openstreetmap
+            Case cMenu_Ort_Map_WebTileServer
+                Me.Optionen.LocalizationSettings.MapType = eMapTypes.WebTileServer
                 Me.Optionen.Store()
 
                 RaiseEvent MapTypeChanged()
 
-            Case eMenuConstants.btnOrtDestroy_Shape_Wikimapia
-                Me.Optionen.LocalizationSettings.MapType = eMapTypes.wikimapia
+            Case cMenu_Ort_Map_WMS
+                Me.Optionen.LocalizationSettings.MapType = eMapTypes.WMS
                 Me.Optionen.Store()
 
                 RaiseEvent MapTypeChanged()
 
-            Case eMenuConstants.btnOrtDestroy_Reload
+            Case cMenu_Ort_Map_ResetMapControl
                 RaiseEvent ResetMapControl()
 
-            Case eMenuConstants.btnOrtDestroy_DisplayLayerInformation
+            Case cMenu_Ort_Map_ChangeDisplayEPSG
                 RaiseEvent DisplayEPSGChange()
 
-            Case eMenuConstants.btnSaveOrt
+            Case cMenu_Ort_SaveOrt
                 If Not CanEditBeobachtung Then Exit Sub
 
                 Dim iHoehe As Integer = 0
@@ -368,19 +368,19 @@ Partial Public Class Beobachtung
                 RaiseEvent SaveOrt(txtOrtsbezeichnung.Value, _Fundpunkt.X, _Fundpunkt.Y, iToleranz, txtBiotop.Value, iHoehe, txtRegion.Value)
                 Cursor.Current = System.Windows.Forms.Cursors.Default
 
-            Case eMenuConstants.btnCalcHoehe
+            Case cMenu_Ort_CalcHoehe
                 ' Changing coordinates or height needs edit rights on both the record and the
                 ' location data.
                 If Not CanEditBeobachtung Or Not CanEditOrtData Then Exit Sub
 
                 CalcHoehe()
 
-            Case eMenuConstants.btnCoordsPaste
+            Case cMenu_Ort_CoordsPaste
                 If Not CanEditBeobachtung Or Not CanEditOrtData Then Exit Sub
 
                 CoordsPaste()
 
-            Case eMenuConstants.btnDeleteOrt
+            Case cMenu_Ort_ClearOrt
                 If Not CanEditBeobachtung Then Exit Sub
                 ' Nothing happens when no location is assigned. Otherwise the assignment is
                 ' removed only after the user confirms.
@@ -389,90 +389,89 @@ Partial Public Class Beobachtung
                     Set_GUID_Ort("", False, False)
                 End If
 
-            Case eMenuConstants.btnEditOrt
+            Case cMenu_Ort_EditOrt
                 ' Opening the location is allowed without edit rights; only a non-empty GUID is
                 ' required.
                 If Not NORNERIO.Standard.Components.clsGlobalFunctions.GUID_Empty(GUID_Ort) Then RaiseEvent EditOrt(GUID_Ort)
 
-            Case eMenuConstants.btnSearchCoords
+            Case cMenu_Ort_RasterAssistent
                 If Not CanEditBeobachtung Or Not CanEditOrtData Then Exit Sub
 
                 ShowRasterAssistent()
 
-            Case eMenuConstants.btnShowCoordsCode
+            Case cMenu_Ort_CoordsCode
                 If Not CanEditBeobachtung Or Not CanEditOrtData Then Exit Sub
 
                 ShowCoordsCode()
 
-            Case eMenuConstants.btnSearchOrt
+            Case cMenu_Ort_SearchOrt
                 If Not CanEditBeobachtung Then Exit Sub
                 SearchOrt()
 
-            Case eMenuConstants.btnLock
+            Case cMenu_Allgemein_Lock_Disable
 
                 ' Both lock commands need the application-wide AllowLockItems switch and the
                 ' user's LockItems right. StoreData runs first so pending edits are saved before
                 ' the lock status changes. RefreshEnabled runs last so the controls follow the new
                 ' status.
-                If _App.UserRights.AllowLockItems And _App.User.HasRights(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eUserRights.LockItems, "", "", "") Then
+                If _App.UserRights.AllowLockItems And _App.User.HasRights(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eUserRights.eEditLockStatus, "", "", "") Then
                     StoreData(False, "")
-                    ' btnLock passes False and btnUnlock passes True. Handlers of SetNewLockStatus
-                    ' depend on this pairing, so keep it.
+                    ' Disabling protection passes False and enabling passes True (the new lock status).
                     RaiseEvent SetNewLockStatus(False)
                     RefreshEnabled()
                 End If
 
-            Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eMenuConstants.btnUnlock
-                If _App.UserRights.AllowLockItems And _App.User.HasRights(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eUserRights.LockItems, "", "", "") Then
+            Case cMenu_Allgemein_Lock_Enable
+                If _App.UserRights.AllowLockItems And _App.User.HasRights(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eUserRights.eEditLockStatus, "", "", "") Then
                     StoreData(False, "")
                     RaiseEvent SetNewLockStatus(True)
                     RefreshEnabled()
                 End If
 
-            Case eMenuConstants.btnNewBeobachter
+            Case cMenu_Allgemein_CreateBeobachter
                 RaiseEvent CreateBeobachter()
 
-            Case eMenuConstants.btnNewSammlung
+            Case cMenu_Allgemein_CreateSammlung
                 RaiseEvent CreateSammlung()
 
-            Case eMenuConstants.btnNewHerkunft
+            Case cMenu_Allgemein_CreateHerkunft
                 RaiseEvent CreateHerkunft()
 
-            Case eMenuConstants.btnEditWeitereBeobachter
+            Case cMenu_Allgemein_EditWeitereBeobachter
                 EditWeitereBeobachter()
 
             ' This list must match the cases in ChangeFieldsVisible. A value added here but not
             ' there returns from ChangeFieldsVisible without storing or redrawing.
-            Case eMenuConstants.mnuContextMenuBeobachtung_Bestimmer, eMenuConstants.mnuContextMenuBeobachtung_WeitereBeobachter, eMenuConstants.mnuContextMenuBeobachtung_Beobachter_Datumsgenauigkeit, _
-                 eMenuConstants.mnuContextMenuBeobachtung_Sammlung, eMenuConstants.mnuContextMenuBeobachtung_Quelle, eMenuConstants.mnuContextMenuBeobachtung_Herkunft, _
-                 eMenuConstants.mnuContextMenuBeobachtung_Synchronisation, eMenuConstants.mnuContextMenuBeobachtung_Herausgabe, eMenuConstants.mnuContextMenuBeobachtung_Verwendung,
-                 eMenuConstants.mnuContextMenuBeobachtung_Literatur, eMenuConstants.mnuContextMenuBeobachtung_Region, eMenuConstants.mnuContextMenuBeobachtung_Biotop, eMenuConstants.mnuContextMenuBeobachtung_Hoehe, eMenuConstants.mnuContextMenuBeobachtung_ShapeInformationen,
-                 eMenuConstants.mnuContextMenuBeobachtung_Allochthonie, eMenuConstants.mnuContextMenuBeobachtung_AnzahlDetails, eMenuConstants.mnuContextMenuBeobachtung_AnzahlBluehend, eMenuConstants.mnuContextMenuBeobachtung_AnzahlMaennWeib, eMenuConstants.mnuContextMenuBeobachtung_Einheit, eMenuConstants.mnuContextMenuBeobachtung_Qualitaet, eMenuConstants.mnuContextMenuBeobachtung_Nachweissicherheit, eMenuConstants.mnuContextMenuBeobachtung_Alter,
-                 eMenuConstants.mnuContextMenuBeobachtung_Substrat, eMenuConstants.mnuContextMenuBeobachtung_Substratzustand, eMenuConstants.mnuContextMenuBeobachtung_Traegerbaum, eMenuConstants.mnuContextMenuBeobachtung_Deckungsgrad, eMenuConstants.mnuContextMenuBeobachtung_SynonymeNummer
+            Case eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Bestimmer, eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_WeitereBeobachter, eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Datumsgenauigkeit, _
+                 eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Sammlung, eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Quelle, eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Herkunft, _
+                 eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Synchronisation, eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Herausgabe, eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Verwendung,
+                 eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Literatur, eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Region, eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Biotop, eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Hoehe, eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_ShapeInfo,
+                 eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Allochthonie, eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Details, eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_AnzahlBNB, eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_AnzahlMW, eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Einheit, eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Qualitaet, eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Nachweissicherheit, eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Alter,
+                 eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Substrat, eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Substratzustand, eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Traegerbaum, eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Deckungsgrad, eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_SynonymeNummer
                 ChangeFieldsVisible(CType(objTag, eMenuConstants))
 
-            Case eMenuConstants.btnAbbrechen
+            Case cMenu_Allgemein_Reload_Data
                 Beobachtung_Cancel(False)
 
-            Case eMenuConstants.cmnuKopieren
+            Case cMenu_DetailInfos_Copy
                 ' Unlike the copy-ID commands, the clipboard is left untouched when there is no
                 ' detail value.
                 If _LastDetailValue.Length = 0 Then Exit Sub
                 Clipboard.SetText(CStr(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_LastDetailValue, "")))
 
-            Case eMenuConstants.cmnuStartArtFilter
+            Case cMenu_Art_FilterArt
                 ' The species filter starts only for a numeric ID greater than 0. The information
                 ' command below accepts any numeric ID.
                 If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(txtArt.Value) AndAlso CInt(txtArt.Value) > 0 Then RaiseEvent FilterArt(CInt(txtArt.Value))
 
-            Case eMenuConstants.btnChangeErfassungsname
+            Case cMenu_Art_EditErfassungsname
                 EditErfassungsname()
 
-            Case eMenuConstants.btnSearchArt
+            Case cMenu_Art_SearchArt
                 If Not CanEditBeobachtung Then Exit Sub
                 SearchArt()
 
-            Case eMenuConstants.btnShowArtInformation
+            Case cMenu_Art_ShowArtensteckbrief
                 If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(txtArt.Value) Then RaiseEvent ShowArtensteckbrief(CInt(txtArt.Value))
         End Select
     End Sub

@@ -5,7 +5,7 @@ Partial Class Beobachtung
     Friend WithEvents tlpMiddle As TableLayoutPanel
     Friend WithEvents tlpBottom As TableLayoutPanel
     Friend WithEvents tlpTop As TableLayoutPanel
-    Friend WithEvents OverViewMap As NORNERIO.MultiBaseCS.UserControls.OverViewMap
+    Friend WithEvents OverViewMap As NORNERIO.MultiBaseCS.UserControls.DevEx.OverViewMap
     Friend WithEvents tlpAllgemein As TableLayoutPanel
     Friend WithEvents txtHerkunft As Standard.Controls.FilterTextBox
     Friend WithEvents txtQuelle As Standard.Controls.FilterTextBox

@@ -38,7 +38,7 @@ Partial Public Class Beobachtung
                 Case frmKoordinaten.Result_frmAssiKoordinaten.Neu, frmKoordinaten.Result_frmAssiKoordinaten.Verschieben
                     ' A new or moved point always gets tolerance Hundert with depth 5, whatever
                     ' the tolerance was before.
-                    Set_Fundpunkt(FRMAssistent.xWGS84, FRMAssistent.yWGS84, clsEnums.eToleranz.Hundert, 5)
+                    Set_Fundpunkt(FRMAssistent.xWGS84, FRMAssistent.yWGS84, clsEnums.eToleranz.genau_bis_100_m, 5)
                 Case frmKoordinaten.Result_frmAssiKoordinaten.Raster
                     x_Neu = FRMAssistent.Raster.Length
                     ' A raster of just "0" counts as no raster (depth 0). Otherwise the depth is
@@ -47,19 +47,19 @@ Partial Public Class Beobachtung
                     If x_Neu = 1 And FRMAssistent.Raster.Trim = "0" Then x_Neu = 0
                     Select Case x_Neu
                         Case 0
-                            Toleranz = clsEnums.eToleranz.Sonstige
+                            Toleranz = clsEnums.eToleranz.unbekannt
                         Case 1
-                            Toleranz = clsEnums.eToleranz.Messtischblatt
+                            Toleranz = clsEnums.eToleranz.Raster_MTB
                         Case 2
-                            Toleranz = clsEnums.eToleranz.FK_25
+                            Toleranz = clsEnums.eToleranz.Raster_Quadrant
                         Case 3
-                            Toleranz = clsEnums.eToleranz.Einhundert
+                            Toleranz = clsEnums.eToleranz.Raster_4tel_Quadrant
                         Case 4
-                            Toleranz = clsEnums.eToleranz.Zehn
+                            Toleranz = clsEnums.eToleranz.Raster_16tel_Quadrant
                         Case 5
-                            Toleranz = clsEnums.eToleranz.Eins
+                            Toleranz = clsEnums.eToleranz.genau_bis_100_m
                         Case Else
-                            Toleranz = clsEnums.eToleranz.Hundert
+                            Toleranz = clsEnums.eToleranz.genau_bis_100_m
                     End Select
                     Set_Fundpunkt(FRMAssistent.xWGS84, FRMAssistent.yWGS84, Toleranz, x_Neu)
             End Select
@@ -119,7 +119,7 @@ Partial Public Class Beobachtung
             ' Date fields are read without a category key, while species-related fields below are
             ' read per ID_Kategorie.
             Datum = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Datum, Nothing)
-            Monat = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Monat, Nothing)
+            Monat = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.MonatJahr, Nothing)
             If IsDate(Datum) Then
                 ' This is how a default Date value is written in German format, so it counts as
                 ' "no exact date". The month/year text is used instead.
@@ -140,91 +140,91 @@ Partial Public Class Beobachtung
                     _Beobachtung.Jahr = Nothing
                 End If
             End If
-            If IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.GenauigkeitDatum, Nothing)) Then _Beobachtung.ID_GenauigkeitDatum = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.GenauigkeitDatum, Nothing)
+            If IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Genauigkeit_Datum, Nothing)) Then _Beobachtung.ID_GenauigkeitDatum = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Genauigkeit_Datum, Nothing)
         End If
 
-        If Optionen.NewDataPreserveFields.IsPreserveBeobachter Then _Beobachtung.GUID_Beobachter = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Beobachter, Nothing)
+        If Optionen.NewDataPreserveFields.IsPreserveBeobachter Then _Beobachtung.GUID_Beobachter = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.GUID_Beobachter, Nothing)
         ' Bestimmer, Quelle, Herkunft and Einheit are restored when the field is shown or
         ' required. Sammlung and WeitereBeobachter are restored only when shown.
         If Optionen.ViewControlSettings.IsBestimmer Or Optionen.RequiredFields.Bestimmer Then
-            If Optionen.NewDataPreserveFields.IsPreserveBestimmer Then _Beobachtung.GUID_Bestimmer = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Bestimmer, Nothing)
+            If Optionen.NewDataPreserveFields.IsPreserveBestimmer Then _Beobachtung.GUID_Bestimmer = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.GUID_Bestimmer, Nothing)
         End If
         If Optionen.ViewControlSettings.IsWeitereBeobachter Then
             If Optionen.NewDataPreserveFields.IsPreserveWeitereBeobachter Then _Beobachtung.Zusatz_WeitereBeobachter = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.WeitereBeobachter, Nothing)
         End If
         If Optionen.ViewControlSettings.IsSammlung Then
-            If Optionen.NewDataPreserveFields.IsPreserveSammlung Then _Beobachtung.GUID_Sammlung = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Sammlung, Nothing)
+            If Optionen.NewDataPreserveFields.IsPreserveSammlung Then _Beobachtung.GUID_Sammlung = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.GUID_Sammlung, Nothing)
         End If
         If Optionen.ViewControlSettings.IsQuelle Or Optionen.RequiredFields.Quelle Then
             If Optionen.NewDataPreserveFields.IsPreserveQuelle Then _Beobachtung.Quelle = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Quelle, Nothing)
         End If
         If Optionen.ViewControlSettings.IsHerkunft Or Optionen.RequiredFields.Herkunft Then
-            If Optionen.NewDataPreserveFields.IsPreserveHerkunft Then _Beobachtung.GUID_Herkunft = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Herkunft, Nothing)
+            If Optionen.NewDataPreserveFields.IsPreserveHerkunft Then _Beobachtung.GUID_Herkunft = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.GUID_Herkunft, Nothing)
         End If
         If Optionen.NewDataPreserveFields.IsPreserveArt Then
-            If IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Art, ID_Kategorie)) Then _Beobachtung.ID_Art = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Art, _Beobachtung.ID_Kategorie)
+            If IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Art, ID_Kategorie)) Then _Beobachtung.ID_Art = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Art, _Beobachtung.ID_Kategorie)
             ' The negative-proof, not-mapped and dummy species are restored only when the record
             ' is already of that kind.
             If _Beobachtung.IsNegativnachweis Then
-                If IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ArtNegativnachweis, ID_Kategorie)) Then _Beobachtung.ID_Art_Negativnachweis = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ArtNegativnachweis, _Beobachtung.ID_Kategorie)
+                If IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Art_Negativnachweis, ID_Kategorie)) Then _Beobachtung.ID_Art_Negativnachweis = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Art_Negativnachweis, _Beobachtung.ID_Kategorie)
             End If
             If _Beobachtung.IsNichtKartiert Then
-                If IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ArtNichtKartiert, ID_Kategorie)) Then _Beobachtung.ID_Art_NichtKartiert = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ArtNichtKartiert, _Beobachtung.ID_Kategorie)
+                If IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Art_NichtKartiert, ID_Kategorie)) Then _Beobachtung.ID_Art_NichtKartiert = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Art_NichtKartiert, _Beobachtung.ID_Kategorie)
             End If
             If _Beobachtung.IsDummyArt Then
                 ' A dummy species is free text, so it is checked for being non-blank rather than
                 ' numeric.
-                If Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ArtDummy, ID_Kategorie).Trim <> "" Then _Beobachtung.Add_DummyArt(ID_Kategorie, Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ArtDummy, _Beobachtung.ID_Kategorie))
+                If Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.DummyArt, ID_Kategorie).Trim <> "" Then _Beobachtung.Add_DummyArt(ID_Kategorie, Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.DummyArt, _Beobachtung.ID_Kategorie))
             End If
         End If
         If Optionen.NewDataPreserveFields.IsPreserveNachweistyp Then
-            If IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Nachweistyp, ID_Kategorie)) Then _Beobachtung.ID_Nachweistyp = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Nachweistyp, _Beobachtung.ID_Kategorie)
+            If IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Nachweistyp, ID_Kategorie)) Then _Beobachtung.ID_Nachweistyp = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Nachweistyp, _Beobachtung.ID_Kategorie)
         End If
         If Optionen.NewDataPreserveFields.IsPreserveVerhalten Then
-            If IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Verhalten, ID_Kategorie)) Then _Beobachtung.ID_Verhalten = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Verhalten, _Beobachtung.ID_Kategorie)
+            If IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Verhalten, ID_Kategorie)) Then _Beobachtung.ID_Verhalten = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Verhalten, _Beobachtung.ID_Kategorie)
         End If
         If Optionen.NewDataPreserveFields.IsPreserveReproduktion Then
-            If IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Reproduktion, ID_Kategorie)) Then _Beobachtung.ID_Reproduktion = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Reproduktion, _Beobachtung.ID_Kategorie)
+            If IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Reproduktion, ID_Kategorie)) Then _Beobachtung.ID_Reproduktion = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Reproduktion, _Beobachtung.ID_Kategorie)
         End If
         If Optionen.ViewControlSettings.IsEinheit Or Optionen.RequiredFields.Einheit Then
             If Optionen.NewDataPreserveFields.IsPreserveEinheit Then
-                If IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Einheit, ID_Kategorie)) Then _Beobachtung.ID_Einheit = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Einheit, _Beobachtung.ID_Kategorie)
+                If IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Einheit, ID_Kategorie)) Then _Beobachtung.ID_Einheit = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Einheit, _Beobachtung.ID_Kategorie)
             End If
         End If
 
         ' Substrate, substrate state, host tree and cover apply only to Vegetation and Pilze.
         Select Case ID_Kategorie
-            Case clsEnums.eKategorie.Vegetation, clsEnums.eKategorie.Pilze
+            Case clsEnums.eKategorie.Pflanzen, clsEnums.eKategorie.Pilze
                 If Optionen.ViewControlSettings.IsSubstrat Then
                     If Optionen.NewDataPreserveFields.IsPreserveSubstrat Then
-                        If IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Substrat, ID_Kategorie)) Then _Beobachtung.ID_Substrat = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Substrat, _Beobachtung.ID_Kategorie)
+                        If IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Substrat, ID_Kategorie)) Then _Beobachtung.ID_Substrat = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Substrat, _Beobachtung.ID_Kategorie)
                     End If
                 End If
         End Select
 
         Select Case ID_Kategorie
-            Case clsEnums.eKategorie.Vegetation, clsEnums.eKategorie.Pilze
+            Case clsEnums.eKategorie.Pflanzen, clsEnums.eKategorie.Pilze
                 If Optionen.ViewControlSettings.IsSubstratzustand Then
                     If Optionen.NewDataPreserveFields.IsPreserveSubstratzustand Then
-                        If IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Substratzustand, ID_Kategorie)) Then _Beobachtung.ID_Substratzustand = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Substratzustand, _Beobachtung.ID_Kategorie)
+                        If IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Substratzustand, ID_Kategorie)) Then _Beobachtung.ID_Substratzustand = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Substratzustand, _Beobachtung.ID_Kategorie)
                     End If
                 End If
         End Select
 
         Select Case ID_Kategorie
-            Case clsEnums.eKategorie.Vegetation, clsEnums.eKategorie.Pilze
+            Case clsEnums.eKategorie.Pflanzen, clsEnums.eKategorie.Pilze
                 If Optionen.ViewControlSettings.IsTraegerbaum Then
                     If Optionen.NewDataPreserveFields.IsPreserveTraegerbaum Then
-                        If IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Traegerbaum, ID_Kategorie)) Then _Beobachtung.ID_Traegerbaum = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Traegerbaum, _Beobachtung.ID_Kategorie)
+                        If IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Traegerbaum, ID_Kategorie)) Then _Beobachtung.ID_Traegerbaum = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Traegerbaum, _Beobachtung.ID_Kategorie)
                     End If
                 End If
         End Select
 
         Select Case ID_Kategorie
-            Case clsEnums.eKategorie.Vegetation, clsEnums.eKategorie.Pilze
+            Case clsEnums.eKategorie.Pflanzen, clsEnums.eKategorie.Pilze
                 If Optionen.ViewControlSettings.IsDeckungsgrad Then
                     If Optionen.NewDataPreserveFields.IsPreserveDeckungsgrad Then
-                        If IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Deckungsgrad, ID_Kategorie)) Then _Beobachtung.ID_Deckungsgrad = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Deckungsgrad, _Beobachtung.ID_Kategorie)
+                        If IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Deckungsgrad, ID_Kategorie)) Then _Beobachtung.ID_Deckungsgrad = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Deckungsgrad, _Beobachtung.ID_Kategorie)
                     End If
                 End If
         End Select
@@ -235,14 +235,14 @@ Partial Public Class Beobachtung
         If IsNumber(txtArt.Value) Then check_IsFledermaus = BaseClasses.clsGlobalFunctions.IsFledermaus(CInt(txtArt.Value), _App)
         If check_IsFledermaus Then
             If Optionen.NewDataPreserveFields.IsPreserveQuartiertyp Then
-                If IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Quartiertyp, ID_Kategorie)) Then _Beobachtung.ID_Quartiertyp = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Quartiertyp, _Beobachtung.ID_Kategorie)
+                If IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Quartiertyp, ID_Kategorie)) Then _Beobachtung.ID_Quartiertyp = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Quartiertyp, _Beobachtung.ID_Kategorie)
             End If
         End If
 
         If Optionen.NewDataPreserveFields.IsPreserveAnzahl Then
-            If IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.GenauigkeitAnzahl, Nothing)) Then _Beobachtung.ID_GenauigkeitAnzahl = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.GenauigkeitAnzahl, Nothing)
-            If IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.AnzahlMin, Nothing)) Then _Beobachtung.AnzahlMin = CInt(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.AnzahlMin, Nothing))
-            If IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.AnzahlMax, Nothing)) Then _Beobachtung.AnzahlMax = CInt(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.AnzahlMax, Nothing))
+            If IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Genauigkeit_Anzahl, Nothing)) Then _Beobachtung.ID_GenauigkeitAnzahl = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Genauigkeit_Anzahl, Nothing)
+            If IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Anzahl_Min, Nothing)) Then _Beobachtung.AnzahlMin = CInt(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Anzahl_Min, Nothing))
+            If IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Anzahl_Max, Nothing)) Then _Beobachtung.AnzahlMax = CInt(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Anzahl_Max, Nothing))
         End If
 
         If Optionen.NewDataPreserveFields.IsPreserveBemerkung Then _Beobachtung.Bemerkung = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Bemerkung, Nothing)
@@ -263,9 +263,9 @@ Partial Public Class Beobachtung
             ' Coordinates and height are restored only when no place is linked or the linked place
             ' is a base place.
             If Standard.Components.clsGlobalFunctions.GUID_Empty(OrtGUID) OrElse CBool(Basisort) Then
-                Longitude = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Longitude, Nothing)
-                Latitude = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Latitude, Nothing)
-                Tolerance = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ToleranzFundpunkt, Nothing)
+                Longitude = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.xWGS84, Nothing)
+                Latitude = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.yWGS84, Nothing)
+                Tolerance = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Toleranz, Nothing)
                 If IsNumber(Longitude) AndAlso IsNumber(Latitude) Then
                     If IsNumber(Tolerance) Then
                         ' 4326 is the EPSG code for WGS84. The tolerance is stored both on the

@@ -30,15 +30,15 @@ Partial Public Class Beobachtung
             ' the branch below, and that list must be discarded first.
             If txtArtExtended.DataTable IsNot Nothing AndAlso CInt(txtArtExtended.Tag) <> 0 Then txtArtExtended.ClearDataTable()
             ' The unfiltered units dataset is refreshed on every call before it is read.
-            _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.DT_MethodenEinheiten_ohne_Filter)
+            _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Einheit)
 
 
             lstFields.Clear()
-            lstFields.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.DT_MethodenEinheiten_ohne_Filter))
+            lstFields.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Einheit))
             With txtArtExtended
-                .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.ComboBox
+                .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
                 .OwnerForm = Me.ParentForm
-                .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.DT_MethodenEinheiten_ohne_Filter, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.AllForDB, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.DT_MethodenEinheiten_ohne_Filter), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.DT_MethodenEinheiten_ohne_Filter), lstFields)
+                .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Einheit, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Einheit), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Einheit), lstFields)
                 .IsShowAllIfOnlyOneLeft = True
             End With
 
@@ -74,11 +74,11 @@ Partial Public Class Beobachtung
                 lstFields.Clear()
                 lstFields.Add(sDisplayMember)
                 With txtArtExtended
-                    .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Text
+                    .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Normal
                     .OwnerForm = Me.ParentForm
                     ' The filter keeps every ID from 9999990 upward out of this list, so the
                     ' placeholder codes can never be chosen as the concrete species.
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(_App.NetObjects.ComboBoxDatasets.GetArtenComboDatasetTyp(_Beobachtung.ID_Kategorie), True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.AllForDB, "ID_Art < 9999990", ""), sDisplayMember, _App.NetObjects.ComboBoxDatasets.ValueMember(_App.NetObjects.ComboBoxDatasets.GetArtenComboDatasetTyp(_Beobachtung.ID_Kategorie)), lstFields)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(_App.NetObjects.ComboBoxDatasets.GetArtenComboDatasetTyp(_Beobachtung.ID_Kategorie), True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "ID_Art < 9999990", ""), sDisplayMember, _App.NetObjects.ComboBoxDatasets.ValueMember(_App.NetObjects.ComboBoxDatasets.GetArtenComboDatasetTyp(_Beobachtung.ID_Kategorie)), lstFields)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
@@ -180,7 +180,7 @@ Partial Public Class Beobachtung
                 pSql.Append("Anzahl > 0 OR ID_Art IN (" & 9999990 + lGruppe & "," & 10000000 + lGruppe & "," & 10000010 + lGruppe & ")")
             End If
 
-            eDatasetTyp = clsComboBoxDatasets.eComboDatasetTyp.DT_SpeziellenArtengruppenMitArten_Ohne_Kategorie_Filter
+            eDatasetTyp = clsComboBoxDatasets.eComboDatasetTyp.ArtenSpezielleArtengruppe
         Else
             _App.NetObjects.ComboBoxDatasets.ID_Parent = 0
             eDatasetTyp = _App.NetObjects.ComboBoxDatasets.GetArtenComboDatasetTyp(_Beobachtung.ID_Kategorie)
@@ -190,9 +190,9 @@ Partial Public Class Beobachtung
             lstFields.Clear()
             lstFields.Add(sDisplayMember)
             With txtArt
-                .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Text
+                .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Normal
                 .OwnerForm = Me.ParentForm
-                .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eDatasetTyp, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.AllForDB, pSql.ToString, ""), sDisplayMember, _App.NetObjects.ComboBoxDatasets.ValueMember(eDatasetTyp), lstFields)
+                .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eDatasetTyp, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, pSql.ToString, ""), sDisplayMember, _App.NetObjects.ComboBoxDatasets.ValueMember(eDatasetTyp), lstFields)
                 .IsShowAllIfOnlyOneLeft = True
             End With
         Else
@@ -246,7 +246,7 @@ Partial Public Class Beobachtung
 
         'Verhalten
         pSQL.Clear()
-        pList = _App.NetObjects.InvalidRefListItems.GetInvalidItems(eTables.dbo_tblBeob_Verhalten, ID_Kategorie, lID_Gruppe, lID_Art, _App.System.Bundesland)
+        pList = _App.NetObjects.InvalidRefListItems.GetInvalidItems(eTables.tblVerhalten, ID_Kategorie, lID_Gruppe, lID_Art, _App.System.Bundesland)
 
         For Each l As Int32 In pList
             If pSQL.Length > 0 Then pSQL.Append(" AND ")
@@ -259,7 +259,7 @@ Partial Public Class Beobachtung
 
         'NAchweistyp
         pSQL.Clear()
-        pList = _App.NetObjects.InvalidRefListItems.GetInvalidItems(eTables.dbo_tblBeob_Nachweistyp, ID_Kategorie, lID_Gruppe, lID_Art, _App.System.Bundesland)
+        pList = _App.NetObjects.InvalidRefListItems.GetInvalidItems(eTables.tblNachweistyp, ID_Kategorie, lID_Gruppe, lID_Art, _App.System.Bundesland)
 
         For Each l As Int32 In pList
             If pSQL.Length > 0 Then pSQL.Append(" AND ")
@@ -270,7 +270,7 @@ Partial Public Class Beobachtung
 
         'Reproduktionscodes überprüfen
         pSQL.Clear()
-        pList = _App.NetObjects.InvalidRefListItems.GetInvalidItems(eTables.dbo_tblBeob_Reproduktion, ID_Kategorie, lID_Gruppe, lID_Art, _App.System.Bundesland)
+        pList = _App.NetObjects.InvalidRefListItems.GetInvalidItems(eTables.tblReproduktion, ID_Kategorie, lID_Gruppe, lID_Art, _App.System.Bundesland)
 
         For Each l As Int32 In pList
             If pSQL.Length > 0 Then pSQL.Append(" AND ")
@@ -281,7 +281,7 @@ Partial Public Class Beobachtung
 
         'einheiten überprüfen
         pSQL.Clear()
-        pList = _App.NetObjects.InvalidRefListItems.GetInvalidItems(eTables.TBL_REF_EINHEIT, ID_Kategorie, lID_Gruppe, lID_Art, _App.System.Bundesland)
+        pList = _App.NetObjects.InvalidRefListItems.GetInvalidItems(eTables.tblEinheiten, ID_Kategorie, lID_Gruppe, lID_Art, _App.System.Bundesland)
 
         For Each l As Int32 In pList
             If pSQL.Length > 0 Then pSQL.Append(" AND ")

@@ -48,18 +48,18 @@ Partial Public Class Beobachtung
 			' Rebuilds when the box has no table yet or when the cached person dataset changed
 			' after the Ticks stored on this box. Or evaluates both sides, so IsUpdated is also
 			' called for a box without a table.
-			If txtBeobachter.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.Personen,
+			If txtBeobachter.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.Beobachter,
 																												txtBeobachter.Ticks) = True Then
 				listDisplayMember.Clear()
-				listDisplayMember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Personen))
+				listDisplayMember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter))
 
 				With txtBeobachter
-					.Type = FilterTextBox.eType.Text
+					.Type = FilterTextBox.eType.Normal
 					.OwnerForm = Me.ParentForm
 
-					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Personen, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
-																 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Personen),
-																 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Personen),
+					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Beobachter, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
+																 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter),
+																 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter),
 																 listDisplayMember)
 
 					.IsShowAllIfOnlyOneLeft = True
@@ -70,7 +70,7 @@ Partial Public Class Beobachtung
 				With txtBeobachter
 					' The existing table is kept and passed through ClearValues. The ContainsValue
 					' check below therefore runs on the table as ClearValues leaves it.
-					_App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Personen)
+					_App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beobachter)
 				End With
 
 			End If
@@ -78,9 +78,9 @@ Partial Public Class Beobachtung
 			' A stored value missing from the filtered list, for example one the category filter
 			' leaves out, is added to the table. Without this the box could not show the record's
 			' current value.
-			If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBeobachter.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Personen, sValue) = False Then
+			If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBeobachter.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beobachter, sValue) = False Then
 				With txtBeobachter
-					_App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Personen, sValue)
+					_App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beobachter, sValue)
 				End With
 			End If
 
@@ -93,7 +93,7 @@ Partial Public Class Beobachtung
 				' Storing the cache ticks makes later calls reuse the table until the person
 				' dataset changes. The observer and identifier boxes keep separate ticks, so
 				' rebuilding one does not mark the other as current.
-				.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(clsComboBoxDatasets.eComboDatasetTyp.Personen)
+				.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(clsComboBoxDatasets.eComboDatasetTyp.Beobachter)
 			End With
 
 		End If
@@ -102,18 +102,18 @@ Partial Public Class Beobachtung
 
 			If sValue.Trim = "" Then sValue = NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(System.Guid.Empty.ToString)
 
-			If txtBestimmer.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.Personen,
+			If txtBestimmer.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.Beobachter,
 																												 txtBestimmer.Ticks) = True Then
 				listDisplayMember.Clear()
-				listDisplayMember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Personen))
+				listDisplayMember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter))
 
 				With txtBestimmer
-					.Type = FilterTextBox.eType.Text
+					.Type = FilterTextBox.eType.Normal
 					.OwnerForm = Me.ParentForm
 
-					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Personen, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
-																 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Personen),
-																 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Personen),
+					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Beobachter, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
+																 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter),
+																 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter),
 																 listDisplayMember)
 
 					.IsShowAllIfOnlyOneLeft = True
@@ -122,14 +122,14 @@ Partial Public Class Beobachtung
 			Else
 
 				With txtBestimmer
-					_App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Personen)
+					_App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beobachter)
 				End With
 
 			End If
 
-			If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBestimmer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Personen, sValue) = False Then
+			If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBestimmer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beobachter, sValue) = False Then
 				With txtBestimmer
-					_App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Personen, sValue)
+					_App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beobachter, sValue)
 				End With
 			End If
 
@@ -139,7 +139,7 @@ Partial Public Class Beobachtung
 				.Value = sValue
 				' Kept per box. Both person boxes read the same dataset but are refreshed
 				' independently.
-				.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(clsComboBoxDatasets.eComboDatasetTyp.Personen)
+				.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(clsComboBoxDatasets.eComboDatasetTyp.Beobachter)
 			End With
 
 		End If
@@ -151,17 +151,17 @@ Partial Public Class Beobachtung
 
 			' Date accuracy is refreshed by cache presence instead of ticks. The table is rebuilt
 			' only when the dataset is not cached, and no Ticks are stored for this box.
-			If txtDatumsgenauigkeit.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Datumsgenauigkeit) = False Then
+			If txtDatumsgenauigkeit.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitDatum) = False Then
 				listDisplayMember.Clear()
-				listDisplayMember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Datumsgenauigkeit))
+				listDisplayMember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitDatum))
 
 				With txtDatumsgenauigkeit
-					.Type = FilterTextBox.eType.Text
+					.Type = FilterTextBox.eType.Normal
 					.OwnerForm = Me.ParentForm
 
-					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Datumsgenauigkeit, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
-																 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Datumsgenauigkeit),
-																 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Datumsgenauigkeit),
+					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitDatum, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
+																 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitDatum),
+																 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitDatum),
 																 listDisplayMember)
 
 					.IsShowAllIfOnlyOneLeft = True
@@ -170,14 +170,14 @@ Partial Public Class Beobachtung
 			Else
 
 				With txtDatumsgenauigkeit
-					_App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Datumsgenauigkeit)
+					_App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitDatum)
 				End With
 
 			End If
 
-			If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtDatumsgenauigkeit.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Datumsgenauigkeit, sValue) = False Then
+			If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtDatumsgenauigkeit.DataTable, clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitDatum, sValue) = False Then
 				With txtDatumsgenauigkeit
-					_App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Datumsgenauigkeit, sValue)
+					_App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitDatum, sValue)
 				End With
 			End If
 
@@ -201,7 +201,7 @@ Partial Public Class Beobachtung
 				listDisplayMember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Sammlung))
 
 				With txtSammlung
-					.Type = FilterTextBox.eType.Text
+					.Type = FilterTextBox.eType.Normal
 					.OwnerForm = Me.ParentForm
 
 					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Sammlung, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
@@ -246,7 +246,7 @@ Partial Public Class Beobachtung
 			' has origin entries.
 			Select Case _App.User.Herkunft_Mode
 
-				Case clsEnums.eModeHerkunft.Single
+				Case clsEnums.eModeHerkunft.ExpandRights
 					If Me.Beobachtung_IsNew = False Then
 						' Compares the record's creator with the signed-in user. Only records of
 						' other users get the filter in Single mode.
@@ -255,7 +255,7 @@ Partial Public Class Beobachtung
 						End If
 					End If
 
-				Case clsEnums.eModeHerkunft.Multi
+				Case clsEnums.eModeHerkunft.ReduceRights
 					' In Multi mode a user without origin entries keeps the full list.
 					If _App.User.Herkunft_HasItems = True Then
 						Herkunft_Filter = _App.User.Herkunft_GUID_Herkunft_ComboxDataset_Filter
@@ -280,7 +280,7 @@ Partial Public Class Beobachtung
 				listDisplayMember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Herkunft))
 
 				With txtHerkunft
-					.Type = FilterTextBox.eType.Text
+					.Type = FilterTextBox.eType.Normal
 					.OwnerForm = Me.ParentForm
 
 					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Herkunft, True, _Beobachtung.ID_Kategorie,
@@ -324,19 +324,19 @@ Partial Public Class Beobachtung
 
 			' Unlike most boxes, an empty source value is not replaced. An empty string reaches
 			' ContainsValue and AddValue as it is.
-			If txtQuelle.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.Quellen,
+			If txtQuelle.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.Quelle,
 																												txtQuelle.Ticks) = True Then
 				listDisplayMember.Clear()
-				listDisplayMember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Quellen))
+				listDisplayMember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Quelle))
 
 				With txtQuelle
 					' Memo type is used here and for regions, while the other boxes use Text.
-					.Type = FilterTextBox.eType.Memo
+					.Type = FilterTextBox.eType.Normal
 					.OwnerForm = Me.ParentForm
 
-					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Quellen, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
-																 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Quellen),
-																 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Quellen),
+					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Quelle, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
+																 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Quelle),
+																 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Quelle),
 																 listDisplayMember)
 
 					.IsShowAllIfOnlyOneLeft = True
@@ -345,14 +345,14 @@ Partial Public Class Beobachtung
 			Else
 
 				With txtQuelle
-					_App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Quellen)
+					_App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Quelle)
 				End With
 
 			End If
 
-			If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtQuelle.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Quellen, sValue) = False Then
+			If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtQuelle.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Quelle, sValue) = False Then
 				With txtQuelle
-					_App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Quellen, sValue)
+					_App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Quelle, sValue)
 				End With
 			End If
 
@@ -360,7 +360,7 @@ Partial Public Class Beobachtung
 				If .MustRefresh = True Then .Refresh()
 
 				.Value = sValue
-				.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(clsComboBoxDatasets.eComboDatasetTyp.Quellen)
+				.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(clsComboBoxDatasets.eComboDatasetTyp.Quelle)
 			End With
 		End If
 
@@ -369,15 +369,15 @@ Partial Public Class Beobachtung
 			' It is also the only list requested with False as the second StdDataTable argument.
 			If txtSyncronisation.DataTable Is Nothing Then
 				listDisplayMember.Clear()
-				listDisplayMember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.CSV_Sync))
+				listDisplayMember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Synchronisation))
 
 				With txtSyncronisation
-					.Type = FilterTextBox.eType.Text
+					.Type = FilterTextBox.eType.Normal
 					.OwnerForm = Me.ParentForm
 
-					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.CSV_Sync, False, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
-																 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.CSV_Sync),
-																 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.CSV_Sync),
+					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Synchronisation, False, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
+																 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Synchronisation),
+																 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Synchronisation),
 																 listDisplayMember)
 
 					.IsShowAllIfOnlyOneLeft = True
@@ -396,17 +396,17 @@ Partial Public Class Beobachtung
 		If Control Is txtHerausgabe Then
 
 			' Release status is refreshed by cache presence; no ticks are kept for this box.
-			If txtHerausgabe.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Infosperre) = False Then
+			If txtHerausgabe.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Herausgabe) = False Then
 				listDisplayMember.Clear()
-				listDisplayMember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Infosperre))
+				listDisplayMember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Herausgabe))
 
 				With txtHerausgabe
-					.Type = FilterTextBox.eType.Text
+					.Type = FilterTextBox.eType.Normal
 					.OwnerForm = Me.ParentForm
 
-					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Infosperre, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
-																 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Infosperre),
-																 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Infosperre),
+					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Herausgabe, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
+																 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Herausgabe),
+																 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Herausgabe),
 																 listDisplayMember)
 
 					.IsShowAllIfOnlyOneLeft = True
@@ -415,14 +415,14 @@ Partial Public Class Beobachtung
 			Else
 
 				With txtHerausgabe
-					_App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Infosperre)
+					_App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Herausgabe)
 				End With
 
 			End If
 
-			If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtHerausgabe.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Infosperre, sValue) = False Then
+			If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtHerausgabe.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Herausgabe, sValue) = False Then
 				With txtHerausgabe
-					_App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Infosperre, sValue)
+					_App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Herausgabe, sValue)
 				End With
 			End If
 
@@ -437,7 +437,7 @@ Partial Public Class Beobachtung
 				listDisplayMember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Verwendung))
 
 				With txtVerwendung
-					.Type = FilterTextBox.eType.Text
+					.Type = FilterTextBox.eType.Normal
 					.OwnerForm = Me.ParentForm
 
 					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Verwendung, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
@@ -468,17 +468,17 @@ Partial Public Class Beobachtung
 
 		If Control Is txtToleranz Then
 
-			If txtToleranz.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Delete_Ok) = False Then
+			If txtToleranz.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Toleranz) = False Then
 				listDisplayMember.Clear()
-				listDisplayMember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Delete_Ok))
+				listDisplayMember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Toleranz))
 
 				With txtToleranz
-					.Type = FilterTextBox.eType.Text
+					.Type = FilterTextBox.eType.Normal
 					.OwnerForm = Me.ParentForm
 
-					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Delete_Ok, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
-																 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Delete_Ok),
-																 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Delete_Ok),
+					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Toleranz, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
+																 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Toleranz),
+																 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Toleranz),
 																 listDisplayMember)
 
 					.IsShowAllIfOnlyOneLeft = True
@@ -491,14 +491,14 @@ Partial Public Class Beobachtung
 			Else
 
 				With txtToleranz
-					_App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Delete_Ok)
+					_App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Toleranz)
 				End With
 
 			End If
 
-			If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtToleranz.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Delete_Ok, sValue) = False Then
+			If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtToleranz.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Toleranz, sValue) = False Then
 				With txtToleranz
-					_App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Delete_Ok, sValue)
+					_App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Toleranz, sValue)
 				End With
 			End If
 
@@ -511,18 +511,18 @@ Partial Public Class Beobachtung
 		If Control Is txtRegion Then
 
 			' Tick-based refresh like the person boxes. The ticks are stored after Value is set.
-			If txtRegion.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.Regions,
+			If txtRegion.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.Region,
 																										  txtRegion.Ticks) = True Then
 				listDisplayMember.Clear()
-				listDisplayMember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Regions))
+				listDisplayMember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Region))
 
 				With txtRegion
-					.Type = FilterTextBox.eType.Memo
+					.Type = FilterTextBox.eType.Normal
 					.OwnerForm = Me.ParentForm
 
-					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Regions, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
-																				 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Regions),
-																				 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Regions),
+					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Region, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
+																				 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Region),
+																				 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Region),
 																				 listDisplayMember)
 
 					.IsShowAllIfOnlyOneLeft = True
@@ -531,14 +531,14 @@ Partial Public Class Beobachtung
 			Else
 
 				With txtRegion
-					_App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Regions)
+					_App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Region)
 				End With
 
 			End If
 
-			If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtRegion.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Regions, sValue) = False Then
+			If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtRegion.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Region, sValue) = False Then
 				With txtRegion
-					_App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Regions, sValue)
+					_App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Region, sValue)
 				End With
 			End If
 
@@ -546,7 +546,7 @@ Partial Public Class Beobachtung
 				If .MustRefresh = True Then .Refresh()
 
 				.Value = sValue
-				.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(clsComboBoxDatasets.eComboDatasetTyp.Regions)
+				.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(clsComboBoxDatasets.eComboDatasetTyp.Region)
 			End With
 		End If
 
@@ -558,7 +558,7 @@ Partial Public Class Beobachtung
 				listDisplayMember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Biotop))
 
 				With txtBiotop
-					.Type = FilterTextBox.eType.Text
+					.Type = FilterTextBox.eType.Normal
 					.OwnerForm = Me.ParentForm
 
 					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Biotop, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
@@ -607,7 +607,7 @@ Partial Public Class Beobachtung
 				listDisplayMember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.NachweisTyp))
 
 				With txtNachweistyp
-					.Type = FilterTextBox.eType.Text
+					.Type = FilterTextBox.eType.Normal
 					.OwnerForm = Me.ParentForm
 
 					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.NachweisTyp, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
@@ -643,7 +643,7 @@ Partial Public Class Beobachtung
 			End With
 
 			' Called only after the table, Tag and Value of this box are settled.
-			SetDescriptionRefListItems(txtNachweistyp, clsTables.eTables.tabBeob_NachweisTyp)
+			SetDescriptionRefListItems(txtNachweistyp, clsTables.eTables.tblNachweistyp)
 
 		End If
 
@@ -661,7 +661,7 @@ Partial Public Class Beobachtung
 				listDisplayMember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Alter))
 
 				With txtAlter
-					.Type = FilterTextBox.eType.Text
+					.Type = FilterTextBox.eType.Normal
 					.OwnerForm = Me.ParentForm
 
 					' Unlike the other lists, this one receives the record's AddIn type, which is
@@ -698,7 +698,7 @@ Partial Public Class Beobachtung
 			End With
 
 			' Runs after Tag and Value are set, like the other description calls in this method.
-			SetDescriptionRefListItems(txtAlter, clsTables.eTables.tabLUA_Alter)
+			SetDescriptionRefListItems(txtAlter, clsTables.eTables.tblAlter)
 
 		End If
 
@@ -720,7 +720,7 @@ Partial Public Class Beobachtung
 				listDisplayMember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Verhalten))
 
 				With txtVerhalten
-					.Type = FilterTextBox.eType.Text
+					.Type = FilterTextBox.eType.Normal
 					.OwnerForm = Me.ParentForm
 
 					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Verhalten, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
@@ -752,7 +752,7 @@ Partial Public Class Beobachtung
 				.Value = sValue
 			End With
 
-			SetDescriptionRefListItems(txtVerhalten, clsTables.eTables.tabLUA_Verhalten)
+			SetDescriptionRefListItems(txtVerhalten, clsTables.eTables.tblVerhalten)
 
 		End If
 
@@ -763,7 +763,7 @@ Partial Public Class Beobachtung
 				listDisplayMember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Qualitaet))
 
 				With txtQualitaet
-					.Type = FilterTextBox.eType.Text
+					.Type = FilterTextBox.eType.Normal
 					.OwnerForm = Me.ParentForm
 
 					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Qualitaet, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
@@ -794,7 +794,7 @@ Partial Public Class Beobachtung
 				.Value = sValue
 			End With
 
-			SetDescriptionRefListItems(txtQualitaet, clsTables.eTables.tabBeob_ArtQualitaet)
+			SetDescriptionRefListItems(txtQualitaet, clsTables.eTables.tblQualitaet)
 
 		End If
 
@@ -812,7 +812,7 @@ Partial Public Class Beobachtung
 				listDisplayMember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Reproduktion))
 
 				With txtReproduktion
-					.Type = FilterTextBox.eType.Text
+					.Type = FilterTextBox.eType.Normal
 					.OwnerForm = Me.ParentForm
 
 					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Reproduktion, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
@@ -845,7 +845,7 @@ Partial Public Class Beobachtung
 				.Value = sValue
 			End With
 
-			SetDescriptionRefListItems(txtReproduktion, clsTables.eTables.tabLUA_Reproduktion)
+			SetDescriptionRefListItems(txtReproduktion, clsTables.eTables.tblReproduktion)
 
 		End If
 
@@ -856,7 +856,7 @@ Partial Public Class Beobachtung
 				listDisplayMember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Substrat))
 
 				With txtSubstrat
-					.Type = FilterTextBox.eType.Text
+					.Type = FilterTextBox.eType.Normal
 					.OwnerForm = Me.ParentForm
 
 					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Substrat, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
@@ -889,7 +889,7 @@ Partial Public Class Beobachtung
 
 			' Substrate is refreshed by cache presence only and has no category Tag, so a category
 			' change alone does not rebuild it.
-			SetDescriptionRefListItems(txtSubstrat, clsTables.eTables.tabLUA_Substrat)
+			SetDescriptionRefListItems(txtSubstrat, clsTables.eTables.tblSubstrat)
 
 		End If
 
@@ -900,7 +900,7 @@ Partial Public Class Beobachtung
 				listDisplayMember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.SubstratZustand))
 
 				With txtSubstratzustand
-					.Type = FilterTextBox.eType.Text
+					.Type = FilterTextBox.eType.Normal
 					.OwnerForm = Me.ParentForm
 
 					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.SubstratZustand, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
@@ -931,23 +931,23 @@ Partial Public Class Beobachtung
 				.Value = sValue
 			End With
 
-			SetDescriptionRefListItems(txtSubstratzustand, clsTables.eTables.tabLUA_SubstratZustand)
+			SetDescriptionRefListItems(txtSubstratzustand, clsTables.eTables.tblSubstratzustand)
 
 		End If
 
 		If Control Is txtDeckungsgrad Then
 
-			If txtDeckungsgrad.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Deckungsbereich) = False Then
+			If txtDeckungsgrad.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Deckungsgrad) = False Then
 				listDisplayMember.Clear()
-				listDisplayMember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Deckungsbereich))
+				listDisplayMember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Deckungsgrad))
 
 				With txtDeckungsgrad
-					.Type = FilterTextBox.eType.Text
+					.Type = FilterTextBox.eType.Normal
 					.OwnerForm = Me.ParentForm
 
-					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Deckungsbereich, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
-																				 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Deckungsbereich),
-																				 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Deckungsbereich),
+					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Deckungsgrad, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
+																				 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Deckungsgrad),
+																				 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Deckungsgrad),
 																				 listDisplayMember)
 
 					.IsShowAllIfOnlyOneLeft = True
@@ -956,14 +956,14 @@ Partial Public Class Beobachtung
 			Else
 
 				With txtDeckungsgrad
-					_App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Deckungsbereich)
+					_App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Deckungsgrad)
 				End With
 
 			End If
 
-			If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtDeckungsgrad.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Deckungsbereich, sValue) = False Then
+			If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtDeckungsgrad.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Deckungsgrad, sValue) = False Then
 				With txtDeckungsgrad
-					_App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Deckungsbereich, sValue)
+					_App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Deckungsgrad, sValue)
 				End With
 			End If
 
@@ -973,7 +973,7 @@ Partial Public Class Beobachtung
 				.Value = sValue
 			End With
 
-			SetDescriptionRefListItems(txtDeckungsgrad, clsTables.eTables.tabLUA_Deckung)
+			SetDescriptionRefListItems(txtDeckungsgrad, clsTables.eTables.tblDeckungsgrad)
 
 		End If
 
@@ -981,17 +981,17 @@ Partial Public Class Beobachtung
 
 			' Carrier tree is refreshed by cache presence; unlike the neighbouring blocks, no
 			' description step follows it.
-			If txtTraegerbaum.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Traegerbaum) = False Then
+			If txtTraegerbaum.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Traegerbaeume) = False Then
 				listDisplayMember.Clear()
-				listDisplayMember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Traegerbaum))
+				listDisplayMember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Traegerbaeume))
 
 				With txtTraegerbaum
-					.Type = FilterTextBox.eType.Text
+					.Type = FilterTextBox.eType.Normal
 					.OwnerForm = Me.ParentForm
 
-					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Traegerbaum, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
-																				 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Traegerbaum),
-																				 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Traegerbaum),
+					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Traegerbaeume, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
+																				 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Traegerbaeume),
+																				 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Traegerbaeume),
 																				 listDisplayMember)
 
 					.IsShowAllIfOnlyOneLeft = True
@@ -1000,14 +1000,14 @@ Partial Public Class Beobachtung
 			Else
 
 				With txtTraegerbaum
-					_App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Traegerbaum)
+					_App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Traegerbaeume)
 				End With
 
 			End If
 
-			If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtTraegerbaum.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Traegerbaum, sValue) = False Then
+			If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtTraegerbaum.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Traegerbaeume, sValue) = False Then
 				With txtTraegerbaum
-					_App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Traegerbaum, sValue)
+					_App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Traegerbaeume, sValue)
 				End With
 			End If
 
@@ -1021,17 +1021,17 @@ Partial Public Class Beobachtung
 
 		If Control Is txtQuartier Then
 
-			If txtQuartier.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Quartier) = False Then
+			If txtQuartier.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Quartiertyp) = False Then
 				listDisplayMember.Clear()
-				listDisplayMember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Quartier))
+				listDisplayMember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Quartiertyp))
 
 				With txtQuartier
-					.Type = FilterTextBox.eType.Text
+					.Type = FilterTextBox.eType.Normal
 					.OwnerForm = Me.ParentForm
 
-					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Quartier, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
-																				 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Quartier),
-																				 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Quartier),
+					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Quartiertyp, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
+																				 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Quartiertyp),
+																				 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Quartiertyp),
 																				 listDisplayMember)
 
 					.IsShowAllIfOnlyOneLeft = True
@@ -1040,14 +1040,14 @@ Partial Public Class Beobachtung
 			Else
 
 				With txtQuartier
-					_App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Quartier)
+					_App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Quartiertyp)
 				End With
 
 			End If
 
-			If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtQuartier.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Quartier, sValue) = False Then
+			If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtQuartier.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Quartiertyp, sValue) = False Then
 				With txtQuartier
-					_App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Quartier, sValue)
+					_App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Quartiertyp, sValue)
 				End With
 			End If
 
@@ -1057,7 +1057,7 @@ Partial Public Class Beobachtung
 				.Value = sValue
 			End With
 
-			SetDescriptionRefListItems(txtQuartier, clsTables.eTables.tabBeob_Quartier)
+			SetDescriptionRefListItems(txtQuartier, clsTables.eTables.tblQuartiertyp)
 
 		End If
 
@@ -1074,7 +1074,7 @@ Partial Public Class Beobachtung
 				listDisplayMember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitAnzahl))
 
 				With txtGenauigkeitAnzahl
-					.Type = FilterTextBox.eType.Text
+					.Type = FilterTextBox.eType.Normal
 					.OwnerForm = Me.ParentForm
 
 					' Built with Nothing in place of the record's category, so this list does not
@@ -1123,7 +1123,7 @@ Partial Public Class Beobachtung
 				listDisplayMember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Einheit))
 
 				With txtEinheit
-					.Type = FilterTextBox.eType.Text
+					.Type = FilterTextBox.eType.Normal
 					.OwnerForm = Me.ParentForm
 
 					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Einheit, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Unbekannt, "", ""),
@@ -1158,7 +1158,7 @@ Partial Public Class Beobachtung
 			End With
 
 			' Called last in the block, after the category Tag and Value are in place.
-			SetDescriptionRefListItems(txtEinheit, clsTables.eTables.tabLUA_EAZ_Einheiten)
+			SetDescriptionRefListItems(txtEinheit, clsTables.eTables.tblEinheiten)
 
 
 		End If
@@ -1166,20 +1166,20 @@ Partial Public Class Beobachtung
 		If Control Is txtNachweissicherheit Then
 
 			' A cache miss clears the table first, so the rebuild below uses the current dataset.
-			If _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.NachweisMass) = False Then txtNachweissicherheit.ClearDataTable()
+			If _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Nachweissicherheit) = False Then txtNachweissicherheit.ClearDataTable()
 
-			If txtNachweissicherheit.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.NachweisMass) = False Then
+			If txtNachweissicherheit.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Nachweissicherheit) = False Then
 				listDisplayMember.Clear()
-				listDisplayMember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.NachweisMass))
+				listDisplayMember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Nachweissicherheit))
 
 				With txtNachweissicherheit
-					.Type = FilterTextBox.eType.Text
+					.Type = FilterTextBox.eType.Normal
 					.OwnerForm = Me.ParentForm
 
 					' Like count accuracy, this list is requested without the record's category.
-					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.NachweisMass, True, Nothing, clsEnums.eAddInType.Unbekannt, "", ""),
-																				 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.NachweisMass),
-																				 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.NachweisMass),
+					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Nachweissicherheit, True, Nothing, clsEnums.eAddInType.Unbekannt, "", ""),
+																				 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Nachweissicherheit),
+																				 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Nachweissicherheit),
 																				 listDisplayMember)
 
 					.IsShowAllIfOnlyOneLeft = True
@@ -1188,14 +1188,14 @@ Partial Public Class Beobachtung
 			Else
 
 				With txtNachweissicherheit
-					_App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.NachweisMass)
+					_App.NetObjects.ComboBoxDatasets.ClearValues(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Nachweissicherheit)
 				End With
 
 			End If
 
-			If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtNachweissicherheit.DataTable, clsComboBoxDatasets.eComboDatasetTyp.NachweisMass, sValue) = False Then
+			If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtNachweissicherheit.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Nachweissicherheit, sValue) = False Then
 				With txtNachweissicherheit
-					_App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.NachweisMass, sValue)
+					_App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Nachweissicherheit, sValue)
 				End With
 			End If
 

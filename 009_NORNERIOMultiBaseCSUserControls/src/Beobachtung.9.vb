@@ -40,7 +40,7 @@ Partial Public Class Beobachtung
         If ReloadCombos Then
             ' The shared combo datasets are reloaded first, and then every filter box drops its
             ' own table, so none keeps the old list.
-            _App.NetObjects.ComboBoxDatasets.Refresh(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.eAlle)
+            _App.NetObjects.ComboBoxDatasets.Refresh()
 
             'Filtercomboboxen löschen
             txtBeobachter.ClearDataTable()
@@ -250,7 +250,7 @@ Partial Public Class Beobachtung
             ' Substrate and substrate condition apply only to ePflanze and eTier. For any other
             ' category both stay off.
             Select Case ID_Kategorie
-                Case clsEnums.eKategorie.ePflanze, clsEnums.eKategorie.eTier
+                Case clsEnums.eKategorie.Pflanzen, clsEnums.eKategorie.Pilze
                     bFlag = Optionen.ViewControlSettings.IsSubstrat
                     bFlag_2 = Optionen.ViewControlSettings.IsSubstratzustand
                 Case Else
@@ -270,7 +270,7 @@ Partial Public Class Beobachtung
             End If
 
             Select Case ID_Kategorie
-                Case clsEnums.eKategorie.ePflanze, clsEnums.eKategorie.eTier
+                Case clsEnums.eKategorie.Pflanzen, clsEnums.eKategorie.Pilze
                     bFlag = Optionen.ViewControlSettings.IsTraegerbaum
                     bFlag_2 = Optionen.ViewControlSettings.IsDeckungsgrad
                 Case Else
@@ -308,7 +308,7 @@ Partial Public Class Beobachtung
             ' For ePflanze and eTier the male/female fields hold flowering and non-flowering
             ' counts instead. Both fields are blanked first so a missing count shows as empty.
             Select Case _Beobachtung.ID_Kategorie
-                Case clsEnums.eKategorie.ePflanze, clsEnums.eKategorie.eTier
+                Case clsEnums.eKategorie.Pflanzen, clsEnums.eKategorie.Pilze
                     txtAnzahlMaennlich.Value = ""
                     txtAnzahlWeiblich.Value = ""
                     If _Beobachtung.AnzahlBluehend.HasValue Then txtAnzahlMaennlich.Value = _Beobachtung.AnzahlBluehend.Value.ToString
@@ -422,13 +422,13 @@ Partial Public Class Beobachtung
 
         ' The search form is created once and kept in _App.Objects. Later calls get the same
         ' instance back, so every option below is set again on each call.
-        If Not _App.Objects.Exists(clsApplication_Objects.eObjects.frmSearchArt) Then
+        If Not _App.Objects.Exists(clsApplication_Objects.eObjects.SearchArt) Then
             'Objekt erstellen
             frmArtSearch = New frmSearchArt(_App)
-            _App.Objects.AddObject(clsApplication_Objects.eObjects.frmSearchArt, frmArtSearch)
+            _App.Objects.AddObject(clsApplication_Objects.eObjects.SearchArt, frmArtSearch)
         End If
 
-        frmArtSearch = DirectCast(_App.Objects.GetObject(clsApplication_Objects.eObjects.frmSearchArt), frmSearchArt)
+        frmArtSearch = DirectCast(_App.Objects.GetObject(clsApplication_Objects.eObjects.SearchArt), frmSearchArt)
 
         With frmArtSearch
             .UseFilterArtentyp = True
@@ -509,11 +509,11 @@ Partial Public Class Beobachtung
         If Not strGUID.Trim = "" Then
             'GUID eintragen?
             Select Case SearchOrte.Verknuepfungsmodus
-                Case clsEnums.eVerknuepfungsmodus.eObjekt
+                Case clsEnums.eVerknuepfungsmodus.Ortszuordnung
                     Set_GUID_Ort(strGUID, False, True)
-                Case clsEnums.eVerknuepfungsmodus.eBeobachtung
+                Case clsEnums.eVerknuepfungsmodus.Basisort
                     Set_GUID_Ort(strGUID, True, True)
-                Case clsEnums.eVerknuepfungsmodus.eDatenblatt
+                Case clsEnums.eVerknuepfungsmodus.NurWerte
                     Set_GUID_Ort_Data(strGUID)
             End Select
         End If

@@ -129,7 +129,7 @@ Partial Class Beobachtung
         Me.panWebTileServer = New ComponentFactory.Krypton.Toolkit.KryptonPanel()
         Me.GMapViewer = New NORNERIO.MultiBaseCS.BaseClasses.GMapViewer()
         Me.panOverviewMap = New ComponentFactory.Krypton.Toolkit.KryptonPanel()
-        Me.OverViewMap = New NORNERIO.MultiBaseCS.UserControls.OverViewMap()
+        Me.OverViewMap = New NORNERIO.MultiBaseCS.UserControls.DevEx.OverViewMap()
         Me.Panel = New System.Windows.Forms.Panel()
         Me.ToolTip = New System.Windows.Forms.ToolTip(Me.components)
         Me.tlpContainer.SuspendLayout()
@@ -452,7 +452,7 @@ Partial Class Beobachtung
         Me.tlpAllgemein.SetColumnSpan(Me.txtDatumsgenauigkeit, 3)
         Me.txtDatumsgenauigkeit.DataFilter = ""
         Me.txtDatumsgenauigkeit.DataTable = Nothing
-        Me.txtDatumsgenauigkeit.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.CustomList
+        Me.txtDatumsgenauigkeit.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.AlwaysWithAllRecords
         Me.txtDatumsgenauigkeit.DisplayMember = ""
         Me.txtDatumsgenauigkeit.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtDatumsgenauigkeit.ExcludeSearchColumns = CType(resources.GetObject("txtDatumsgenauigkeit.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -500,7 +500,7 @@ Partial Class Beobachtung
         Me.txtDatumsgenauigkeit.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtDatumsgenauigkeit.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtDatumsgenauigkeit.Ticks = CType(0, Long)
-        Me.txtDatumsgenauigkeit.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.FiltertextBox_V8
+        Me.txtDatumsgenauigkeit.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtDatumsgenauigkeit.Value = ""
         Me.txtDatumsgenauigkeit.ValueMember = ""
         Me.txtDatumsgenauigkeit.VisibleColumns = CType(resources.GetObject("txtDatumsgenauigkeit.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -666,7 +666,7 @@ Partial Class Beobachtung
         Me.txtVerwendung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtVerwendung.DataFilter = ""
         Me.txtVerwendung.DataTable = Nothing
-        Me.txtVerwendung.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.CustomList
+        Me.txtVerwendung.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.AlwaysWithAllRecords
         Me.txtVerwendung.DisplayMember = ""
         Me.txtVerwendung.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtVerwendung.ExcludeSearchColumns = CType(resources.GetObject("txtVerwendung.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -714,7 +714,7 @@ Partial Class Beobachtung
         Me.txtVerwendung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtVerwendung.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtVerwendung.Ticks = CType(0, Long)
-        Me.txtVerwendung.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.FiltertextBox_V8
+        Me.txtVerwendung.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtVerwendung.Value = ""
         Me.txtVerwendung.ValueMember = ""
         Me.txtVerwendung.VisibleColumns = CType(resources.GetObject("txtVerwendung.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -729,7 +729,7 @@ Partial Class Beobachtung
         Me.txtHerausgabe.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtHerausgabe.DataFilter = ""
         Me.txtHerausgabe.DataTable = Nothing
-        Me.txtHerausgabe.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.CustomList
+        Me.txtHerausgabe.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.AlwaysWithAllRecords
         Me.txtHerausgabe.DisplayMember = ""
         Me.txtHerausgabe.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtHerausgabe.ExcludeSearchColumns = CType(resources.GetObject("txtHerausgabe.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -777,7 +777,7 @@ Partial Class Beobachtung
         Me.txtHerausgabe.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtHerausgabe.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtHerausgabe.Ticks = CType(0, Long)
-        Me.txtHerausgabe.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.FiltertextBox_V8
+        Me.txtHerausgabe.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtHerausgabe.Value = ""
         Me.txtHerausgabe.ValueMember = ""
         Me.txtHerausgabe.VisibleColumns = CType(resources.GetObject("txtHerausgabe.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -810,7 +810,7 @@ Partial Class Beobachtung
         Me.txtSyncronisation.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtSyncronisation.DataFilter = ""
         Me.txtSyncronisation.DataTable = Nothing
-        Me.txtSyncronisation.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.CustomList
+        Me.txtSyncronisation.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.AlwaysWithAllRecords
         Me.txtSyncronisation.DisplayMember = ""
         Me.txtSyncronisation.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtSyncronisation.ExcludeSearchColumns = CType(resources.GetObject("txtSyncronisation.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -858,7 +858,7 @@ Partial Class Beobachtung
         Me.txtSyncronisation.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtSyncronisation.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtSyncronisation.Ticks = CType(0, Long)
-        Me.txtSyncronisation.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.FiltertextBox_V8
+        Me.txtSyncronisation.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtSyncronisation.Value = ""
         Me.txtSyncronisation.ValueMember = ""
         Me.txtSyncronisation.VisibleColumns = CType(resources.GetObject("txtSyncronisation.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -873,7 +873,7 @@ Partial Class Beobachtung
         Me.txtSammlung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtSammlung.DataFilter = ""
         Me.txtSammlung.DataTable = Nothing
-        Me.txtSammlung.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.CustomList
+        Me.txtSammlung.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.AlwaysWithAllRecords
         Me.txtSammlung.DisplayMember = ""
         Me.txtSammlung.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtSammlung.ExcludeSearchColumns = CType(resources.GetObject("txtSammlung.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))

@@ -43,9 +43,10 @@ Partial Class Beobachtung
     Public Delegate Sub UndoChangedEventHandler()
 
     ''' <summary>
-    ''' Values start at 1, so the default 0 of an unset eDetailModus variable matches no member.
+    ''' Alle (0) asks RefreshDetailInfos to refresh whatever mode is shown.
     ''' </summary>
     Public Enum eDetailModus As Integer
+        Alle = 0
         InfoArt = 1
         InfoBeobachtung = 2
         InfoGeographicItems = 3

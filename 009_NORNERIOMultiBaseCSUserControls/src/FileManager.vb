@@ -869,7 +869,7 @@ Public Class FileManager
 		Dim FileName As String = ""
 		Dim FilePath As String = ""
 
-		Form = New frmInputExt(_App.Version.AppTitle, "URL:")
+		Form = New frmInputExt(_App.Version.AppTitle, "URL:", "")
 
 		With Form
 			.IsShowHeader = True
@@ -914,7 +914,8 @@ Public Class FileManager
 
 	Private Sub SaveSelectedFilesToMBFiles()
 		Dim FilesList As New clsFiles(_App)
-		Dim FileSelection As stcFileSelection
+		' set aside: stcFileSelection is declared nowhere and this variable is never used
+		' Dim FileSelection As stcFileSelection
 
 		For Each GUID As String In Me.GUIDs_File
 			FilesList.Add_GUID_File(GUID)
@@ -1091,7 +1092,8 @@ Public Class FileManager
 
 	Private Sub SaveSelectedFilesToZip()
 		Dim FilesList As New clsFiles(_App)
-		Dim FileSelection As stcFileSelection
+		' set aside: stcFileSelection is declared nowhere and this variable is never used
+		' Dim FileSelection As stcFileSelection
 
 		For Each GUID As String In Me.GUIDs_File
 			FilesList.Add_GUID_File(GUID)
@@ -1100,7 +1102,7 @@ Public Class FileManager
 		If FilesList.CountFiles = 0 Then Return
 
 
-		If FilesList.FilesToZip(IsExportCategories:=False) Then
+		If FilesList.FilesToZip(IsMBCSExport:=False) Then
 			MessageBox.Show("Die Dateien wurden erfolgreich exportiert.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
 		Else
 			MessageBox.Show("Die Dateien konnten nicht exportiert werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)

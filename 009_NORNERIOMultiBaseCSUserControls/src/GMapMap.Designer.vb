@@ -65,12 +65,12 @@ Partial Class GMapMap
         Me.KryptonSplitContainer.Panel1.Controls.Add(Me.Ort_Info)
         Me.KryptonSplitContainer.Panel1.Controls.Add(Me.Daten_Info)
         Me.KryptonSplitContainer.Panel1.Controls.Add(Me.Punkt_Info)
-        Me.KryptonSplitContainer.Panel1.PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.PanelForm
+        Me.KryptonSplitContainer.Panel1.PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.PanelClient
         '
         'KryptonSplitContainer.Panel2
         '
         Me.KryptonSplitContainer.Panel2.Controls.Add(Me.GMapViewer)
-        Me.KryptonSplitContainer.Panel2.PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.PanelForm
+        Me.KryptonSplitContainer.Panel2.PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.PanelClient
         Me.KryptonSplitContainer.Size = New System.Drawing.Size(848, 480)
         Me.KryptonSplitContainer.SplitterDistance = 300
         Me.KryptonSplitContainer.TabIndex = 4
@@ -130,7 +130,7 @@ Partial Class GMapMap
         Me.GMapViewer.IsShowRaster = False
         Me.GMapViewer.IsShowToolTips = False
         Me.GMapViewer.Location = New System.Drawing.Point(0, 0)
-        Me.GMapViewer.MapFunction = NORNERIO.Standard.GIS.GMapViewer.eMapFunction.Browse
+        Me.GMapViewer.MapFunction = NORNERIO.Standard.GIS.GMapViewer.eMapFunction.Pan
         Me.GMapViewer.Name = "GMapViewer"
         Me.GMapViewer.Size = New System.Drawing.Size(543, 480)
         Me.GMapViewer.StatusBarVisible = True
@@ -148,13 +148,13 @@ Partial Class GMapMap
         'KryptonSplitContainerOrtssuche.Panel1
         '
         Me.KryptonSplitContainerOrtssuche.Panel1.Controls.Add(Me.SearchPlaces)
-        Me.KryptonSplitContainerOrtssuche.Panel1.PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.PanelForm
+        Me.KryptonSplitContainerOrtssuche.Panel1.PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.PanelClient
         Me.KryptonSplitContainerOrtssuche.Panel1MinSize = 250
         '
         'KryptonSplitContainerOrtssuche.Panel2
         '
         Me.KryptonSplitContainerOrtssuche.Panel2.Controls.Add(Me.KryptonSplitContainer)
-        Me.KryptonSplitContainerOrtssuche.Panel2.PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.PanelForm
+        Me.KryptonSplitContainerOrtssuche.Panel2.PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.PanelClient
         Me.KryptonSplitContainerOrtssuche.Size = New System.Drawing.Size(1103, 480)
         Me.KryptonSplitContainerOrtssuche.SplitterDistance = 250
         Me.KryptonSplitContainerOrtssuche.TabIndex = 2

@@ -519,10 +519,10 @@ Public Class GMapMap
 
         Select Case GMapViewer.OverlayGeometryType(LayerKey)
 
-            Case Standard.GIS.GMapViewer.eGeometrieTypes.Punkte
+            Case Standard.GIS.GMapViewer.eGeometrieTypes.Points
                 Return _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.fundpunkt)
 
-            Case Standard.GIS.GMapViewer.eGeometrieTypes.Polygone
+            Case Standard.GIS.GMapViewer.eGeometrieTypes.Mixed
                 Dim oImage As Image = GMapViewer.Overlay(LayerKey).Image
                 If oImage Is Nothing Then oImage = _App.NetObjects.RessourcenFiles.GetImage(RessourcenFiles.eIcons16.einfarbig)
                 Dim LayerImage As Image = New Bitmap(16, 16)
@@ -536,7 +536,7 @@ Public Class GMapMap
 
                 Return LayerImage
 
-            Case Standard.GIS.GMapViewer.eGeometrieTypes.Linien
+            Case Standard.GIS.GMapViewer.eGeometrieTypes.Lines
 
                 Dim LayerImage As Image = New Bitmap(16, 16)
                 Using g As Graphics = Graphics.FromImage(LayerImage)
@@ -548,7 +548,7 @@ Public Class GMapMap
 
                 Return LayerImage
 
-            Case Standard.GIS.GMapViewer.eGeometrieTypes.Flächen
+            Case Standard.GIS.GMapViewer.eGeometrieTypes.Polygons
 
                 Dim LayerImage As Image = New Bitmap(16, 16)
                 Dim ColorFill As Color
@@ -846,19 +846,19 @@ Public Class GMapMap
     Private Function Add_Beobachtung(ByVal LayerKey As String, ByVal oData As BaseClasses.clsBeobachtungData) As Boolean
         Dim sArtname As String = ""
         Select Case _App.Optionen.Options.ArtDisplayModus
-            Case BaseClasses.clsEnums.eArtDisplayModus.BirdBase
+            Case BaseClasses.clsEnums.eArtDisplayModus.Art_BirdBase
                 sArtname = _App.NetObjects.ArtData.ArtData(oData.ID_Art).Art_BirdBase
-            Case BaseClasses.clsEnums.eArtDisplayModus.ArtDeutsch
+            Case BaseClasses.clsEnums.eArtDisplayModus.Art_Deutsch
                 sArtname = _App.NetObjects.ArtData.ArtData(oData.ID_Art).Art_Deutsch
-            Case BaseClasses.clsEnums.eArtDisplayModus.ArtWissenschaftlich
+            Case BaseClasses.clsEnums.eArtDisplayModus.Art_Wissenschaftlich
                 sArtname = _App.NetObjects.ArtData.ArtData(oData.ID_Art).Art_Wissenschaftlich
             Case BaseClasses.clsEnums.eArtDisplayModus.Art_German
                 sArtname = _App.NetObjects.ArtData.ArtData(oData.ID_Art).Art_German
-            Case BaseClasses.clsEnums.eArtDisplayModus.Subgenus
+            Case BaseClasses.clsEnums.eArtDisplayModus.Art_Subgenus
                 sArtname = _App.NetObjects.ArtData.ArtData(oData.ID_Art).Art_Subgenus
-            Case BaseClasses.clsEnums.eArtDisplayModus.Subgeus_Autor
+            Case BaseClasses.clsEnums.eArtDisplayModus.Art_Subgenus_Autor
                 sArtname = _App.NetObjects.ArtData.ArtData(oData.ID_Art).Art_Subgenus_Autor
-            Case BaseClasses.clsEnums.eArtDisplayModus.Wissenschaftlich_Autor
+            Case BaseClasses.clsEnums.eArtDisplayModus.Art_Wissenschaftlich_Autor
                 sArtname = _App.NetObjects.ArtData.ArtData(oData.ID_Art).Art_Wissenschaftlich_Autor
         End Select
         Return Add_Beobachtung(LayerKey, oData.GUID_Daten, oData.xWGS84, oData.yWGS84, oData.ID_Daten & ": " & sArtname)
@@ -913,19 +913,19 @@ Public Class GMapMap
             RaiseEvent ProgressStep()
 
             Select Case _App.Optionen.Options.ArtDisplayModus
-                Case BaseClasses.clsEnums.eArtDisplayModus.BirdBase
+                Case BaseClasses.clsEnums.eArtDisplayModus.Art_BirdBase
                     sArtname = _App.NetObjects.ArtData.ArtData(oDaten.ID_Art).Art_BirdBase
-                Case BaseClasses.clsEnums.eArtDisplayModus.ArtDeutsch
+                Case BaseClasses.clsEnums.eArtDisplayModus.Art_Deutsch
                     sArtname = _App.NetObjects.ArtData.ArtData(oDaten.ID_Art).Art_Deutsch
-                Case BaseClasses.clsEnums.eArtDisplayModus.ArtWissenschaftlich
+                Case BaseClasses.clsEnums.eArtDisplayModus.Art_Wissenschaftlich
                     sArtname = _App.NetObjects.ArtData.ArtData(oDaten.ID_Art).Art_Wissenschaftlich
                 Case BaseClasses.clsEnums.eArtDisplayModus.Art_German
                     sArtname = _App.NetObjects.ArtData.ArtData(oDaten.ID_Art).Art_German
-                Case BaseClasses.clsEnums.eArtDisplayModus.Subgenus
+                Case BaseClasses.clsEnums.eArtDisplayModus.Art_Subgenus
                     sArtname = _App.NetObjects.ArtData.ArtData(oDaten.ID_Art).Art_Subgenus
-                Case BaseClasses.clsEnums.eArtDisplayModus.Subgeus_Autor
+                Case BaseClasses.clsEnums.eArtDisplayModus.Art_Subgenus_Autor
                     sArtname = _App.NetObjects.ArtData.ArtData(oDaten.ID_Art).Art_Subgenus_Autor
-                Case BaseClasses.clsEnums.eArtDisplayModus.Wissenschaftlich_Autor
+                Case BaseClasses.clsEnums.eArtDisplayModus.Art_Wissenschaftlich_Autor
                     sArtname = _App.NetObjects.ArtData.ArtData(oDaten.ID_Art).Art_Wissenschaftlich_Autor
             End Select
 
@@ -979,7 +979,7 @@ Public Class GMapMap
         ' Hit testing is switched off for this layer.
         GMapViewer.Overlay("#WKTItems#").IsHitTestEnabled = False
         GMapViewer.Overlay("#WKTItems#").Icon = RessourcenFiles.eIcons16.geometrie
-        GMapViewer.Overlay("#WKTItems#").IconSize = RessourcenFiles.eFundpunkteSize.Größe_3
+        GMapViewer.Overlay("#WKTItems#").IconSize = RessourcenFiles.eFundpunkteSize.Size_14
         Return RefreshMap(True, False, False)
 
     End Function
@@ -1282,7 +1282,7 @@ Public Class GMapMap
         GMapViewer.Overlay("#CoordSystems#").Caption = "Koordinate (" & x & ", " & y & ")"
         GMapViewer.Overlay("#CoordSystems#").IsHitTestEnabled = True
         GMapViewer.Overlay("#CoordSystems#").Icon = RessourcenFiles.eIcons16.geometrie
-        GMapViewer.Overlay("#CoordSystems#").IconSize = RessourcenFiles.eFundpunkteSize.Größe_3
+        GMapViewer.Overlay("#CoordSystems#").IconSize = RessourcenFiles.eFundpunkteSize.Size_14
         RefreshMap(True, False, False)
 
     End Sub
@@ -1399,19 +1399,19 @@ Public Class GMapMap
     Private Function GetRandomIconColor() As Standard.RessourcenFiles.eFundpunkte
         Dim IconColors As List(Of Standard.RessourcenFiles.eFundpunkte) = New List(Of Standard.RessourcenFiles.eFundpunkte)
         Dim RND As Random = New Random(Environment.TickCount)
-        IconColors.Add(Standard.RessourcenFiles.eFundpunkte.Fundort_Beo)
-        IconColors.Add(Standard.RessourcenFiles.eFundpunkte.Fundort_BeoGray)
-        IconColors.Add(Standard.RessourcenFiles.eFundpunkte.Fundort_BeoCyan)
-        IconColors.Add(Standard.RessourcenFiles.eFundpunkte.Fundort_BeoGreen)
-        IconColors.Add(Standard.RessourcenFiles.eFundpunkte.Fundort_BeoPink)
-        IconColors.Add(Standard.RessourcenFiles.eFundpunkte.Fundort_BeoRed)
-        IconColors.Add(Standard.RessourcenFiles.eFundpunkte.Fundort_BeoYellow)
-        IconColors.Add(Standard.RessourcenFiles.eFundpunkte.Fundort_Brutvogel)
-        IconColors.Add(Standard.RessourcenFiles.eFundpunkte.Fundort_FFH2_gruen)
-        IconColors.Add(Standard.RessourcenFiles.eFundpunkte.Fundort_FFH5_Gewaesser)
-        IconColors.Add(Standard.RessourcenFiles.eFundpunkte.Fundort_BeoRed)
-        IconColors.Add(Standard.RessourcenFiles.eFundpunkte.Fundort_BeoYellow)
-        IconColors.Add(Standard.RessourcenFiles.eFundpunkte.Fundort_Brutvogel)
+        IconColors.Add(Standard.RessourcenFiles.eFundpunkte.A_Dark_Blue)
+        IconColors.Add(Standard.RessourcenFiles.eFundpunkte.C_Dark_Grey)
+        IconColors.Add(Standard.RessourcenFiles.eFundpunkte.B_Light_Blue)
+        IconColors.Add(Standard.RessourcenFiles.eFundpunkte.E_Dark_Green)
+        IconColors.Add(Standard.RessourcenFiles.eFundpunkte.H_Light_Red)
+        IconColors.Add(Standard.RessourcenFiles.eFundpunkte.G_Dark_Red)
+        IconColors.Add(Standard.RessourcenFiles.eFundpunkte.F_Dark_Orange)
+        IconColors.Add(Standard.RessourcenFiles.eFundpunkte.K_Dark_Violett)
+        IconColors.Add(Standard.RessourcenFiles.eFundpunkte.I_Sachsen_Green)
+        IconColors.Add(Standard.RessourcenFiles.eFundpunkte.D_Light_Grey)
+        IconColors.Add(Standard.RessourcenFiles.eFundpunkte.G_Dark_Red)
+        IconColors.Add(Standard.RessourcenFiles.eFundpunkte.F_Dark_Orange)
+        IconColors.Add(Standard.RessourcenFiles.eFundpunkte.K_Dark_Violett)
         Return IconColors(RND.Next(0, IconColors.Count))
     End Function
 
@@ -1557,7 +1557,7 @@ Public Class GMapMap
                 ' appending, so a single batch can exceed the limit by one GUID.
                 If oBuilder.ToString.Length > _App.Database.MaxQueryLength Or i = _Layer_GUID_Daten(Layer).Count - 1 Then
 
-                    Beobachtungen.DatasetTyp = BaseClasses.clsBeobachtungen.eDatasetTyp.Beobachtungen
+                    Beobachtungen.DatasetTyp = BaseClasses.clsBeobachtungen.eDatasetTyp.tblDatenWithJoins
                     Beobachtungen.WhereClause = "GUID_Daten IN (" & oBuilder.ToString & ")"
                     oBuilder.Clear()
 
@@ -1566,19 +1566,19 @@ Public Class GMapMap
                     For Each oDR As DataRow In oDS.Tables(0).Rows
 
                         Select Case _App.Optionen.Options.ArtDisplayModus
-                            Case BaseClasses.clsEnums.eArtDisplayModus.BirdBase
+                            Case BaseClasses.clsEnums.eArtDisplayModus.Art_BirdBase
                                 sArtname = _App.NetObjects.ArtData.ArtData(CInt(NZ(oDR("ID_Art"), 0))).Art_BirdBase
-                            Case BaseClasses.clsEnums.eArtDisplayModus.ArtDeutsch
+                            Case BaseClasses.clsEnums.eArtDisplayModus.Art_Deutsch
                                 sArtname = _App.NetObjects.ArtData.ArtData(CInt(NZ(oDR("ID_Art"), 0))).Art_Deutsch
-                            Case BaseClasses.clsEnums.eArtDisplayModus.ArtWissenschaftlich
+                            Case BaseClasses.clsEnums.eArtDisplayModus.Art_Wissenschaftlich
                                 sArtname = _App.NetObjects.ArtData.ArtData(CInt(NZ(oDR("ID_Art"), 0))).Art_Wissenschaftlich
                             Case BaseClasses.clsEnums.eArtDisplayModus.Art_German
                                 sArtname = _App.NetObjects.ArtData.ArtData(CInt(NZ(oDR("ID_Art"), 0))).Art_German
-                            Case BaseClasses.clsEnums.eArtDisplayModus.Subgenus
+                            Case BaseClasses.clsEnums.eArtDisplayModus.Art_Subgenus
                                 sArtname = _App.NetObjects.ArtData.ArtData(CInt(NZ(oDR("ID_Art"), 0))).Art_Subgenus
-                            Case BaseClasses.clsEnums.eArtDisplayModus.Subgeus_Autor
+                            Case BaseClasses.clsEnums.eArtDisplayModus.Art_Subgenus_Autor
                                 sArtname = _App.NetObjects.ArtData.ArtData(CInt(NZ(oDR("ID_Art"), 0))).Art_Subgenus_Autor
-                            Case BaseClasses.clsEnums.eArtDisplayModus.Wissenschaftlich_Autor
+                            Case BaseClasses.clsEnums.eArtDisplayModus.Art_Wissenschaftlich_Autor
                                 sArtname = _App.NetObjects.ArtData.ArtData(CInt(NZ(oDR("ID_Art"), 0))).Art_Wissenschaftlich_Autor
                         End Select
 
@@ -1644,7 +1644,7 @@ Public Class GMapMap
                 ' Same batching as for observations. Orte.IncludeGliederung is set on every batch.
                 If oBuilder.ToString.Length > _App.Database.MaxQueryLength Or i = _Layer_GUID_Ort(Layer).Count - 1 Then
 
-                    Orte.DatasetTyp = BaseClasses.clsOrte.eDatasetTyp.OrteID
+                    Orte.DatasetTyp = BaseClasses.clsOrte.eDatasetTyp.tblOrte
                     Orte.WhereClause = "GUID_Ort IN (" & oBuilder.ToString & ")"
                     Orte.IncludeGliederung = True
                     oBuilder.Clear()
@@ -1701,7 +1701,7 @@ Public Class GMapMap
                         End If
 
                         GMapViewer.Overlay(LayerKey).IconFundpunkt = GetRandomIconColor()
-                        GMapViewer.Overlay(LayerKey).IconSize = RessourcenFiles.eFundpunkteSize.Größe_1
+                        GMapViewer.Overlay(LayerKey).IconSize = RessourcenFiles.eFundpunkteSize.Size_10
                         GMapViewer.Overlay(LayerKey).Transparenz = 75
                         GMapViewer.Overlay(LayerKey).LineWidth = 2
 
@@ -1907,23 +1907,23 @@ Public Class GMapMap
         If oItem_Menu IsNot Nothing Then oParentMenuItem = oItem_Menu
         If oParentMenuItem Is Nothing Then Exit Sub
 
-        _Control.AddToolStripMenuItem(oParentMenuItem, cMenu_Layer_Visible_On.ToString & "_" & LayerKey, "Layer einschalten", cMenu_Layer_Visible_On.ToString & "_" & LayerKey, Nothing, LayerKey, ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked)
-        _Control.AddToolStripMenuItem(oParentMenuItem, cMenu_Layer_Visible_Off.ToString & "_" & LayerKey, "Layer ausschalten", cMenu_Layer_Visible_Off.ToString & "_" & LayerKey, Nothing, LayerKey, ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked)
+        _Control.AddToolStripMenuItem(oParentMenuItem, cMenu_Layer_Visible_On.ToString & "_" & LayerKey, "Layer einschalten", cMenu_Layer_Visible_On.ToString & "_" & LayerKey, Nothing, LayerKey, ToolStripItemDisplayStyle.Text, New EventHandler(AddressOf Menu_Clicked))
+        _Control.AddToolStripMenuItem(oParentMenuItem, cMenu_Layer_Visible_Off.ToString & "_" & LayerKey, "Layer ausschalten", cMenu_Layer_Visible_Off.ToString & "_" & LayerKey, Nothing, LayerKey, ToolStripItemDisplayStyle.Text, New EventHandler(AddressOf Menu_Clicked))
 
         _Control.AddToolStripSeparator(oParentMenuItem)
 
         ' Ordering commands are only offered when there are at least two layers.
         If GMapViewer.Overlays.Count > 1 Then
-            _Control.AddToolStripMenuItem(oParentMenuItem, cMenu_Layer_Top.ToString & "_" & LayerKey, "Layer nach ganz oben", cMenu_Layer_Top.ToString & "_" & LayerKey, Nothing, LayerKey, ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked)
-            _Control.AddToolStripMenuItem(oParentMenuItem, cMenu_Layer_Up.ToString & "_" & LayerKey, "Layer nach oben", cMenu_Layer_Up.ToString & "_" & LayerKey, Nothing, LayerKey, ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked)
-            _Control.AddToolStripMenuItem(oParentMenuItem, cMenu_Layer_Down.ToString & "_" & LayerKey, "Layer nach unten", cMenu_Layer_Down.ToString & "_" & LayerKey, Nothing, LayerKey, ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked)
-            _Control.AddToolStripMenuItem(oParentMenuItem, cMenu_Layer_Bottom.ToString & "_" & LayerKey, "Layer nach ganz unten", cMenu_Layer_Bottom.ToString & "_" & LayerKey, Nothing, LayerKey, ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked)
+            _Control.AddToolStripMenuItem(oParentMenuItem, cMenu_Layer_Top.ToString & "_" & LayerKey, "Layer nach ganz oben", cMenu_Layer_Top.ToString & "_" & LayerKey, Nothing, LayerKey, ToolStripItemDisplayStyle.Text, New EventHandler(AddressOf Menu_Clicked))
+            _Control.AddToolStripMenuItem(oParentMenuItem, cMenu_Layer_Up.ToString & "_" & LayerKey, "Layer nach oben", cMenu_Layer_Up.ToString & "_" & LayerKey, Nothing, LayerKey, ToolStripItemDisplayStyle.Text, New EventHandler(AddressOf Menu_Clicked))
+            _Control.AddToolStripMenuItem(oParentMenuItem, cMenu_Layer_Down.ToString & "_" & LayerKey, "Layer nach unten", cMenu_Layer_Down.ToString & "_" & LayerKey, Nothing, LayerKey, ToolStripItemDisplayStyle.Text, New EventHandler(AddressOf Menu_Clicked))
+            _Control.AddToolStripMenuItem(oParentMenuItem, cMenu_Layer_Bottom.ToString & "_" & LayerKey, "Layer nach ganz unten", cMenu_Layer_Bottom.ToString & "_" & LayerKey, Nothing, LayerKey, ToolStripItemDisplayStyle.Text, New EventHandler(AddressOf Menu_Clicked))
             _Control.AddToolStripSeparator(oParentMenuItem)
         End If
 
-        _Control.AddToolStripMenuItem(oParentMenuItem, cMenu_Layer_Remove.ToString & "_" & LayerKey, "Layer entfernen", cMenu_Layer_Remove.ToString & "_" & LayerKey, Nothing, LayerKey, ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked)
+        _Control.AddToolStripMenuItem(oParentMenuItem, cMenu_Layer_Remove.ToString & "_" & LayerKey, "Layer entfernen", cMenu_Layer_Remove.ToString & "_" & LayerKey, Nothing, LayerKey, ToolStripItemDisplayStyle.Text, New EventHandler(AddressOf Menu_Clicked))
         _Control.AddToolStripSeparator(oParentMenuItem)
-        _Control.AddToolStripMenuItem(oParentMenuItem, cMenu_Layer_Properties.ToString & "_" & LayerKey, "Eigenschaften", cMenu_Layer_Properties.ToString & "_" & LayerKey, Nothing, LayerKey, ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked)
+        _Control.AddToolStripMenuItem(oParentMenuItem, cMenu_Layer_Properties.ToString & "_" & LayerKey, "Eigenschaften", cMenu_Layer_Properties.ToString & "_" & LayerKey, Nothing, LayerKey, ToolStripItemDisplayStyle.Text, New EventHandler(AddressOf Menu_Clicked))
 
     End Sub
 
@@ -1966,7 +1966,7 @@ Public Class GMapMap
         Select Case Button
             Case Windows.Forms.MouseButtons.Right
                 Select Case GMapViewer.MapFunction
-                    Case Standard.GIS.GMapViewer.eMapFunction.DrawPoints
+                    Case Standard.GIS.GMapViewer.eMapFunction.MapClick
                     Case Else
                         ' In point-drawing mode the right click is left to the viewer. Otherwise
                         ' the map menu opens and Cancel stops the viewer's own handling.
@@ -1980,13 +1980,13 @@ Public Class GMapMap
 
         ' These items are shown only for application types ordered above Brutkartierung in that
         ' enum.
-        _ContextMenu.Items(cMenu_Copy_Coords.ToString).Visible = _App.Version.AppType > Standard.Components.clsEnums.eAppTypes.Brutkartierung
-        _ContextMenu.Items(cMenu_Copy_Coords_Seperator.ToString).Visible = _App.Version.AppType > Standard.Components.clsEnums.eAppTypes.Brutkartierung
-        _ContextMenu.Items(cMenu_Add_ShapeFile.ToString).Visible = _App.Version.AppType > Standard.Components.clsEnums.eAppTypes.Brutkartierung
-        _ContextMenu.Items(cMenu_Add_ShapeFile_Seperator.ToString).Visible = _App.Version.AppType > Standard.Components.clsEnums.eAppTypes.Brutkartierung
-        _ContextMenu.Items(cMenu_Add_GeoPackage.ToString).Visible = _App.Version.AppType > Standard.Components.clsEnums.eAppTypes.Brutkartierung
-        _ContextMenu.Items(cMenu_Layer.ToString).Visible = _App.Version.AppType > Standard.Components.clsEnums.eAppTypes.Brutkartierung
-        _ContextMenu.Items(cMenu_Layer_Seperator.ToString).Visible = _App.Version.AppType > Standard.Components.clsEnums.eAppTypes.Brutkartierung
+        _ContextMenu.Items(cMenu_Copy_Coords.ToString).Visible = _App.Version.AppType > BaseClasses.clsEnums.eAppType.Home
+        _ContextMenu.Items(cMenu_Copy_Coords_Seperator.ToString).Visible = _App.Version.AppType > BaseClasses.clsEnums.eAppType.Home
+        _ContextMenu.Items(cMenu_Add_ShapeFile.ToString).Visible = _App.Version.AppType > BaseClasses.clsEnums.eAppType.Home
+        _ContextMenu.Items(cMenu_Add_ShapeFile_Seperator.ToString).Visible = _App.Version.AppType > BaseClasses.clsEnums.eAppType.Home
+        _ContextMenu.Items(cMenu_Add_GeoPackage.ToString).Visible = _App.Version.AppType > BaseClasses.clsEnums.eAppType.Home
+        _ContextMenu.Items(cMenu_Layer.ToString).Visible = _App.Version.AppType > BaseClasses.clsEnums.eAppType.Home
+        _ContextMenu.Items(cMenu_Layer_Seperator.ToString).Visible = _App.Version.AppType > BaseClasses.clsEnums.eAppType.Home
 
         ' These items need a marker under the mouse from the last click.
         _ContextMenu.Items(cMenu_Show_Beobachtung.ToString).Enabled = Not GMapViewer.LastItemTag Is Nothing
@@ -2010,7 +2010,7 @@ Public Class GMapMap
         Try
             ' Brutkartierung never accepts drops. Other types accept any drag that carries at
             ' least one file, and unsupported extensions are filtered only in DragDrop.
-            If _App.Version.AppType = Standard.Components.clsEnums.eAppTypes.Brutkartierung Then
+            If _App.Version.AppType = BaseClasses.clsEnums.eAppType.Home Then
                 e.Effect = DragDropEffects.None
             Else
                 If Not e.Data.GetDataPresent(DataFormats.FileDrop) Then
@@ -2035,7 +2035,7 @@ Public Class GMapMap
 
         Dim bRefreshMap As Boolean = False
 
-        If _App.Version.AppType = Standard.Components.clsEnums.eAppTypes.Brutkartierung Then Exit Sub
+        If _App.Version.AppType = BaseClasses.clsEnums.eAppType.Home Then Exit Sub
 
         oData = CType(e.Data.GetData(DataFormats.FileDrop), String())
         If oData.Length = 0 Then Exit Sub
@@ -2175,7 +2175,7 @@ Public Class GMapMap
             ' result is read back from them after ProjectPoint.
             Dim x = PointWGS84.Lng
             Dim y = PointWGS84.Lat
-            If Application.NetObjects.Projection.ProjectPoint(x, y, CInt(Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.WGS84_Geo_4326), CInt(eCoordSys)) Then
+            If Application.NetObjects.Projection.ProjectPoint(x, y, CInt(Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84), CInt(eCoordSys)) Then
                 CoordsEPSG.Add(CInt(eCoordSys), New NetTopologySuite.Geometries.Coordinate(x, y))
             End If
         Next

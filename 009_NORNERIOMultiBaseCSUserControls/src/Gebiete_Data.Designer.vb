@@ -105,10 +105,10 @@ Partial Class Gebiete_Data
         Me.txtGewaesser.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtGewaesser.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtGewaesser.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtGewaesser.ButtonImage = NORNERIO.Standard.Controls.EingabeStyle.eButtonImage.Combo
+        Me.txtGewaesser.ButtonImage = NORNERIO.Standard.Controls.EingabeStyle.eButtonImage.Dropdown
         Me.txtGewaesser.ButtonTabStop = False
         Me.txtGewaesser.ButtonToolTip = ""
-        Me.txtGewaesser.CheckListItemsMode = NORNERIO.Standard.Controls.EingabeStyle.eCheckListItemsMode.Keine_Prüfung
+        Me.txtGewaesser.CheckListItemsMode = NORNERIO.Standard.Controls.EingabeStyle.eCheckListItemsMode.Off
         Me.txtGewaesser.Datasource = Nothing
         Me.txtGewaesser.DisplayMember = ""
         Me.txtGewaesser.DisplayText = ""
@@ -139,7 +139,7 @@ Partial Class Gebiete_Data
         Me.txtGewaesser.TextActiveBackColor = System.Drawing.Color.White
         Me.txtGewaesser.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
         Me.txtGewaesser.TextBackColor = System.Drawing.SystemColors.Window
-        Me.txtGewaesser.Type = NORNERIO.Standard.Controls.EingabeStyle.eType.Text_Only
+        Me.txtGewaesser.Type = NORNERIO.Standard.Controls.EingabeStyle.eType.Textbox
         Me.txtGewaesser.UseSystemPasswortChar = False
         Me.txtGewaesser.Value = ""
         Me.txtGewaesser.ValueMember = ""
@@ -178,7 +178,7 @@ Partial Class Gebiete_Data
         Me.cboKastentyp.TabIndex = 4
         Me.cboKastentyp.TextActiveBackColor = System.Drawing.Color.White
         Me.cboKastentyp.TextBackColor = System.Drawing.Color.White
-        Me.cboKastentyp.Type = NORNERIO.Standard.Controls.FilterTextBoxStyle.eType.ComboBox_Style
+        Me.cboKastentyp.Type = NORNERIO.Standard.Controls.FilterTextBoxStyle.eType.DropDownList
         Me.cboKastentyp.Value = ""
         Me.cboKastentyp.VisibleColumns = CType(resources.GetObject("cboKastentyp.VisibleColumns"), System.Collections.Generic.List(Of String))
         '
@@ -216,7 +216,7 @@ Partial Class Gebiete_Data
         Me.cboGewaessertyp.TabIndex = 3
         Me.cboGewaessertyp.TextActiveBackColor = System.Drawing.Color.White
         Me.cboGewaessertyp.TextBackColor = System.Drawing.Color.White
-        Me.cboGewaessertyp.Type = NORNERIO.Standard.Controls.FilterTextBoxStyle.eType.ComboBox_Style
+        Me.cboGewaessertyp.Type = NORNERIO.Standard.Controls.FilterTextBoxStyle.eType.DropDownList
         Me.cboGewaessertyp.Value = ""
         Me.cboGewaessertyp.VisibleColumns = CType(resources.GetObject("cboGewaessertyp.VisibleColumns"), System.Collections.Generic.List(Of String))
         '
@@ -254,7 +254,7 @@ Partial Class Gebiete_Data
         Me.cboLandschaftstyp.TabIndex = 1
         Me.cboLandschaftstyp.TextActiveBackColor = System.Drawing.Color.White
         Me.cboLandschaftstyp.TextBackColor = System.Drawing.Color.White
-        Me.cboLandschaftstyp.Type = NORNERIO.Standard.Controls.FilterTextBoxStyle.eType.ComboBox_Style
+        Me.cboLandschaftstyp.Type = NORNERIO.Standard.Controls.FilterTextBoxStyle.eType.DropDownList
         Me.cboLandschaftstyp.Value = ""
         Me.cboLandschaftstyp.VisibleColumns = CType(resources.GetObject("cboLandschaftstyp.VisibleColumns"), System.Collections.Generic.List(Of String))
         '
@@ -292,7 +292,7 @@ Partial Class Gebiete_Data
         Me.cboBetreuer.TabIndex = 0
         Me.cboBetreuer.TextActiveBackColor = System.Drawing.Color.White
         Me.cboBetreuer.TextBackColor = System.Drawing.Color.White
-        Me.cboBetreuer.Type = NORNERIO.Standard.Controls.FilterTextBoxStyle.eType.ComboBox_Style
+        Me.cboBetreuer.Type = NORNERIO.Standard.Controls.FilterTextBoxStyle.eType.DropDownList
         Me.cboBetreuer.Value = ""
         Me.cboBetreuer.VisibleColumns = CType(resources.GetObject("cboBetreuer.VisibleColumns"), System.Collections.Generic.List(Of String))
         '
@@ -304,10 +304,10 @@ Partial Class Gebiete_Data
         Me.txtKastennummer.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtKastennummer.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtKastennummer.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtKastennummer.ButtonImage = NORNERIO.Standard.Controls.EingabeStyle.eButtonImage.Combo
+        Me.txtKastennummer.ButtonImage = NORNERIO.Standard.Controls.EingabeStyle.eButtonImage.Dropdown
         Me.txtKastennummer.ButtonTabStop = False
         Me.txtKastennummer.ButtonToolTip = ""
-        Me.txtKastennummer.CheckListItemsMode = NORNERIO.Standard.Controls.EingabeStyle.eCheckListItemsMode.Keine_Prüfung
+        Me.txtKastennummer.CheckListItemsMode = NORNERIO.Standard.Controls.EingabeStyle.eCheckListItemsMode.Off
         Me.txtKastennummer.Datasource = Nothing
         Me.txtKastennummer.DisplayMember = ""
         Me.txtKastennummer.DisplayText = ""
@@ -338,7 +338,7 @@ Partial Class Gebiete_Data
         Me.txtKastennummer.TextActiveBackColor = System.Drawing.Color.White
         Me.txtKastennummer.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
         Me.txtKastennummer.TextBackColor = System.Drawing.SystemColors.Window
-        Me.txtKastennummer.Type = NORNERIO.Standard.Controls.EingabeStyle.eType.Text_Only
+        Me.txtKastennummer.Type = NORNERIO.Standard.Controls.EingabeStyle.eType.Textbox
         Me.txtKastennummer.UseSystemPasswortChar = False
         Me.txtKastennummer.Value = ""
         Me.txtKastennummer.ValueMember = ""
@@ -351,10 +351,10 @@ Partial Class Gebiete_Data
         Me.txtIDOrtFFHBFN.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtIDOrtFFHBFN.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtIDOrtFFHBFN.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtIDOrtFFHBFN.ButtonImage = NORNERIO.Standard.Controls.EingabeStyle.eButtonImage.Combo
+        Me.txtIDOrtFFHBFN.ButtonImage = NORNERIO.Standard.Controls.EingabeStyle.eButtonImage.Dropdown
         Me.txtIDOrtFFHBFN.ButtonTabStop = False
         Me.txtIDOrtFFHBFN.ButtonToolTip = "ID_Ort FFH-BfN erzeugen"
-        Me.txtIDOrtFFHBFN.CheckListItemsMode = NORNERIO.Standard.Controls.EingabeStyle.eCheckListItemsMode.Keine_Prüfung
+        Me.txtIDOrtFFHBFN.CheckListItemsMode = NORNERIO.Standard.Controls.EingabeStyle.eCheckListItemsMode.Off
         Me.txtIDOrtFFHBFN.Datasource = Nothing
         Me.txtIDOrtFFHBFN.DisplayMember = ""
         Me.txtIDOrtFFHBFN.DisplayText = ""
@@ -385,7 +385,7 @@ Partial Class Gebiete_Data
         Me.txtIDOrtFFHBFN.TextActiveBackColor = System.Drawing.Color.White
         Me.txtIDOrtFFHBFN.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
         Me.txtIDOrtFFHBFN.TextBackColor = System.Drawing.SystemColors.Window
-        Me.txtIDOrtFFHBFN.Type = NORNERIO.Standard.Controls.EingabeStyle.eType.Text_Only
+        Me.txtIDOrtFFHBFN.Type = NORNERIO.Standard.Controls.EingabeStyle.eType.Textbox
         Me.txtIDOrtFFHBFN.UseSystemPasswortChar = False
         Me.txtIDOrtFFHBFN.Value = ""
         Me.txtIDOrtFFHBFN.ValueMember = ""
@@ -424,7 +424,7 @@ Partial Class Gebiete_Data
         Me.cboIDArtFFHBFN.TabIndex = 5
         Me.cboIDArtFFHBFN.TextActiveBackColor = System.Drawing.Color.White
         Me.cboIDArtFFHBFN.TextBackColor = System.Drawing.Color.White
-        Me.cboIDArtFFHBFN.Type = NORNERIO.Standard.Controls.FilterTextBoxStyle.eType.ComboBox_Style
+        Me.cboIDArtFFHBFN.Type = NORNERIO.Standard.Controls.FilterTextBoxStyle.eType.DropDownList
         Me.cboIDArtFFHBFN.Value = ""
         Me.cboIDArtFFHBFN.VisibleColumns = CType(resources.GetObject("cboIDArtFFHBFN.VisibleColumns"), System.Collections.Generic.List(Of String))
         '

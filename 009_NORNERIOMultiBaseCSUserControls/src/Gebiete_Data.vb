@@ -45,7 +45,7 @@ Public Class Gebiete_Data
       ' A read-only file database blocks all edits. Without a site object, the general map edit
       ' right decides.
       If _App.CanEditFileDataBase = False Then Return False
-      If _Ort Is Nothing Then Return _App.User.HasRights(clsEnums.eUserRights.Allow_Edit_Map) Else Return _Ort.CanEdit
+      If _Ort Is Nothing Then Return _App.User.HasRights(clsEnums.eUserRights.eEditOrt) Else Return _Ort.CanEdit("")
     End Get
   End Property
 
@@ -54,7 +54,7 @@ Public Class Gebiete_Data
       If _App.CanEditFileDataBase = False Then Return False
       ' FFH species edits need a loaded site.
       If _Ort Is Nothing Then Return False
-      Return _Ort.CanEditFFHArtenOrt
+      Return _Ort.CanEdit("")
     End Get
   End Property
 
@@ -139,15 +139,15 @@ Public Class Gebiete_Data
     txtKastennummer.IsReadOnly = _Ort.GUID_Ort.Trim = "" Or CanEdit = False
     txtGewaesser.IsReadOnly = _Ort.GUID_Ort.Trim = "" Or CanEdit = False
     ' The FFH IDs are editable only for sites where IsFFHUG holds.
-    txtIDOrtFFHBFN.IsReadOnly = _Ort.GUID_Ort.Trim = "" Or CanEdit = False Or _Func.IsFFHUG(_GUID_Ort, _App, _App.Database.OLEDBTransaction) = False
-    cboIDArtFFHBFN.IsReadOnly = _Ort.GUID_Ort.Trim = "" Or CanEdit = False Or _Func.IsFFHUG(_GUID_Ort, _App, _App.Database.OLEDBTransaction) = False
+    txtIDOrtFFHBFN.IsReadOnly = _Ort.GUID_Ort.Trim = "" Or CanEdit = False Or _Func.IsFFHUG(_GUID_Ort, _App) = False
+    cboIDArtFFHBFN.IsReadOnly = _Ort.GUID_Ort.Trim = "" Or CanEdit = False Or _Func.IsFFHUG(_GUID_Ort, _App) = False
 
     Dim FFHTabsReadOnly As Boolean
-    If _Func.IsFFHUG(_GUID_Ort, _App, _App.Database.OLEDBTransaction) Then
+    If _Func.IsFFHUG(_GUID_Ort, _App) Then
       ' The period check boxes are enabled only for sites where IsFFHUG or IsFFHTG holds, a GUID
       ' is set and the site is editable. Otherwise the variable keeps its default False.
       FFHTabsReadOnly = Not (_Ort.GUID_Ort.Trim = "" Or CanEdit = False)
-    ElseIf _Func.IsFFHTG(_GUID_Ort, _App, _App.Database.OLEDBTransaction) Then
+    ElseIf _Func.IsFFHTG(_GUID_Ort, _App) Then
       FFHTabsReadOnly = Not (_Ort.GUID_Ort.Trim = "" Or CanEdit = False)
     End If
 
@@ -158,8 +158,8 @@ Public Class Gebiete_Data
 
     ' The ID generator button is enabled only while no ID is entered, so an existing ID is not
     ' regenerated from here.
-    txtIDOrtFFHBFN.IsButtonEnabled = _Func.IsFFHUG(_GUID_Ort, _App, _App.Database.OLEDBTransaction) And (CanEdit And txtIDOrtFFHBFN.Value = "")
-    cboIDArtFFHBFN.IsButtonEnabled = _Func.IsFFHUG(_GUID_Ort, _App, _App.Database.OLEDBTransaction) And (CanEdit And txtIDOrtFFHBFN.Value = "")
+    txtIDOrtFFHBFN.IsButtonEnabled = _Func.IsFFHUG(_GUID_Ort, _App) And (CanEdit And txtIDOrtFFHBFN.Value = "")
+    cboIDArtFFHBFN.IsButtonEnabled = _Func.IsFFHUG(_GUID_Ort, _App) And (CanEdit And txtIDOrtFFHBFN.Value = "")
   End Sub
 
   Private Sub CheckCombo(ByVal Control As Object, ByVal Value As String)
@@ -171,17 +171,17 @@ Public Class Gebiete_Data
       If Control Is cboBetreuer Then
         If cboBetreuer.DataTable Is Nothing Then
           ColumnsVisible.Clear()
-          ColumnsVisible.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Betreuer))
+          ColumnsVisible.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter))
           With cboBetreuer
-            .Type = NORNERIO.Standard.Controls.FilterTextBoxStyle.eType.Combo_Filter_Style
+            .Type = NORNERIO.Standard.Controls.FilterTextBoxStyle.eType.DropDown
             .OwnerForm = Me.ParentForm
-            .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Betreuer), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Betreuer), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Betreuer), ColumnsVisible)
+            .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Beobachter), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter), ColumnsVisible)
           End With
         Else
-          _App.NetObjects.ComboBoxDatasets.ClearValues(cboBetreuer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Betreuer)
+          _App.NetObjects.ComboBoxDatasets.ClearValues(cboBetreuer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beobachter)
         End If
-        If _App.NetObjects.ComboBoxDatasets.ContainsValue(cboBetreuer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Betreuer, Value) = False Then
-          _App.NetObjects.ComboBoxDatasets.AddValue(cboBetreuer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Betreuer, Value)
+        If _App.NetObjects.ComboBoxDatasets.ContainsValue(cboBetreuer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beobachter, Value) = False Then
+          _App.NetObjects.ComboBoxDatasets.AddValue(cboBetreuer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beobachter, Value)
         End If
         cboBetreuer.Value = Value
         If cboBetreuer.MustRefresh Then cboBetreuer.Refresh()
@@ -191,17 +191,17 @@ Public Class Gebiete_Data
       If Control Is cboGewaessertyp Then
         If cboGewaessertyp.DataTable Is Nothing Then
           ColumnsVisible.Clear()
-          ColumnsVisible.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Gewässertyp))
+          ColumnsVisible.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Gebiete_Gewaessertyp))
           With cboGewaessertyp
-            .Type = NORNERIO.Standard.Controls.FilterTextBoxStyle.eType.Combo_Filter_Style
+            .Type = NORNERIO.Standard.Controls.FilterTextBoxStyle.eType.DropDown
             .OwnerForm = Me.ParentForm
-            .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Gewässertyp), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Gewässertyp), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Gewässertyp), ColumnsVisible)
+            .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Gebiete_Gewaessertyp), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Gebiete_Gewaessertyp), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Gebiete_Gewaessertyp), ColumnsVisible)
           End With
         Else
-          _App.NetObjects.ComboBoxDatasets.ClearValues(cboGewaessertyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Gewässertyp)
+          _App.NetObjects.ComboBoxDatasets.ClearValues(cboGewaessertyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Gebiete_Gewaessertyp)
         End If
-        If _App.NetObjects.ComboBoxDatasets.ContainsValue(cboGewaessertyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Gewässertyp, Value) = False Then
-          _App.NetObjects.ComboBoxDatasets.AddValue(cboGewaessertyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Gewässertyp, Value)
+        If _App.NetObjects.ComboBoxDatasets.ContainsValue(cboGewaessertyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Gebiete_Gewaessertyp, Value) = False Then
+          _App.NetObjects.ComboBoxDatasets.AddValue(cboGewaessertyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Gebiete_Gewaessertyp, Value)
         End If
         cboGewaessertyp.Value = Value
         If cboGewaessertyp.MustRefresh Then cboGewaessertyp.Refresh()
@@ -210,17 +210,17 @@ Public Class Gebiete_Data
       If Control Is cboKastentyp Then
         If cboKastentyp.DataTable Is Nothing Then
           ColumnsVisible.Clear()
-          ColumnsVisible.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Kastentyp))
+          ColumnsVisible.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Gebiete_KastenTyp))
           With cboKastentyp
-            .Type = NORNERIO.Standard.Controls.FilterTextBoxStyle.eType.Combo_Filter_Style
+            .Type = NORNERIO.Standard.Controls.FilterTextBoxStyle.eType.DropDown
             .OwnerForm = Me.ParentForm
-            .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Kastentyp), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Kastentyp), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Kastentyp), ColumnsVisible)
+            .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Gebiete_KastenTyp), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Gebiete_KastenTyp), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Gebiete_KastenTyp), ColumnsVisible)
           End With
         Else
-          _App.NetObjects.ComboBoxDatasets.ClearValues(cboKastentyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Kastentyp)
+          _App.NetObjects.ComboBoxDatasets.ClearValues(cboKastentyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Gebiete_KastenTyp)
         End If
-        If _App.NetObjects.ComboBoxDatasets.ContainsValue(cboKastentyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Kastentyp, Value) = False Then
-          _App.NetObjects.ComboBoxDatasets.AddValue(cboKastentyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Kastentyp, Value)
+        If _App.NetObjects.ComboBoxDatasets.ContainsValue(cboKastentyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Gebiete_KastenTyp, Value) = False Then
+          _App.NetObjects.ComboBoxDatasets.AddValue(cboKastentyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Gebiete_KastenTyp, Value)
         End If
         cboKastentyp.Value = Value
         If cboKastentyp.MustRefresh Then cboKastentyp.Refresh()
@@ -231,7 +231,7 @@ Public Class Gebiete_Data
           ColumnsVisible.Clear()
           ColumnsVisible.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Landschaftstyp))
           With cboLandschaftstyp
-            .Type = NORNERIO.Standard.Controls.FilterTextBoxStyle.eType.Combo_Filter_Style
+            .Type = NORNERIO.Standard.Controls.FilterTextBoxStyle.eType.DropDown
             .OwnerForm = Me.ParentForm
             .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Landschaftstyp), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Landschaftstyp), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Landschaftstyp), ColumnsVisible)
           End With
@@ -248,17 +248,17 @@ Public Class Gebiete_Data
       If Control Is cboIDArtFFHBFN Then
         If cboIDArtFFHBFN.DataTable Is Nothing Then
           ColumnsVisible.Clear()
-          ColumnsVisible.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Art_FFH_BfN))
+          ColumnsVisible.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.FFHArten))
           With cboIDArtFFHBFN
-            .Type = NORNERIO.Standard.Controls.FilterTextBoxStyle.eType.Combo_Filter_Style
+            .Type = NORNERIO.Standard.Controls.FilterTextBoxStyle.eType.DropDown
             .OwnerForm = Me.ParentForm
-            .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Art_FFH_BfN), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Art_FFH_BfN), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Art_FFH_BfN), ColumnsVisible)
+            .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FFHArten), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.FFHArten), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FFHArten), ColumnsVisible)
           End With
         Else
-          _App.NetObjects.ComboBoxDatasets.ClearValues(cboIDArtFFHBFN.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Art_FFH_BfN)
+          _App.NetObjects.ComboBoxDatasets.ClearValues(cboIDArtFFHBFN.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFHArten)
         End If
-        If _App.NetObjects.ComboBoxDatasets.ContainsValue(cboIDArtFFHBFN.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Art_FFH_BfN, Value) = False Then
-          _App.NetObjects.ComboBoxDatasets.AddValue(cboIDArtFFHBFN.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Art_FFH_BfN, Value)
+        If _App.NetObjects.ComboBoxDatasets.ContainsValue(cboIDArtFFHBFN.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFHArten, Value) = False Then
+          _App.NetObjects.ComboBoxDatasets.AddValue(cboIDArtFFHBFN.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FFHArten, Value)
         End If
         cboIDArtFFHBFN.Value = Value
         If cboIDArtFFHBFN.MustRefresh Then cboIDArtFFHBFN.Refresh()

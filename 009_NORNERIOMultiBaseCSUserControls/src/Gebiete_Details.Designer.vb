@@ -407,7 +407,7 @@ Partial Class Gebiete_Details
         Me.GMapViewer.IsShowRaster = False
         Me.GMapViewer.IsShowToolTips = False
         Me.GMapViewer.Location = New System.Drawing.Point(0, 0)
-        Me.GMapViewer.MapFunction = NORNERIO.Standard.GIS.GMapViewer.eMapFunction.SelectFundpunkts
+        Me.GMapViewer.MapFunction = NORNERIO.Standard.GIS.GMapViewer.eMapFunction.SelectItems
         Me.GMapViewer.Name = "GMapViewer"
         Me.GMapViewer.Size = New System.Drawing.Size(270, 141)
         Me.GMapViewer.StatusBarVisible = False

@@ -499,7 +499,7 @@ Public Class Gebiete_Details
 		End If
 
 		If Me.Ort Is Nothing Then
-            If Not _App.User.HasRights(clsEnums.eUserRights.Locations_Edit, "", "") Then
+            If Not _App.User.HasRights(clsEnums.eUserRights.eEditOrt, "", "") Then
                 If ShowMessage = True Then
                     MessageBox.Show("Sie besitzen keine Berechtigung für diese Aktion.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 End If
@@ -661,7 +661,7 @@ Public Class Gebiete_Details
 			With Me.GMapViewer
 				.ClearOverlays()
 				.ClearFundpunkt()
-				.RefreshMap()
+				.RefreshMap(True)
 			End With
 
 			' After clearing, nothing is recorded as drawn, so the next pending geometry always
@@ -705,7 +705,7 @@ Public Class Gebiete_Details
                 If _Point_For_Map IsNot Nothing Then strCurrentPoint = "POINT (" & _Point_For_Map.X.ToString.Replace(",", ".") & " " & _Point_For_Map.Y.ToString.Replace(",", ".") & ")"
 
                 If _Geometry_For_Map IsNot Nothing AndAlso strNewPoint.Trim <> strCurrentPoint.Trim Then
-                    .AddGeometrie("Geometrie", _Geometry_For_Map)
+                    .AddGeometrie("Geometrie", _Geometry_For_Map, 4326)
                     _Geometry_In_Map = _Geometry_For_Map
                 Else
                     _Geometry_In_Map = Nothing
@@ -719,7 +719,7 @@ Public Class Gebiete_Details
                 End If
 
                 .ZoomToGeometries()
-                .RefreshMap()
+                .RefreshMap(True)
             End With
 
             ' Raised only after a real redraw, not when the map was cleared or nothing changed.
@@ -812,7 +812,7 @@ Public Class Gebiete_Details
         End If
 
         For Each iID In lDetails
-            strBereich = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Dataset_Details_Kategorie, CStr(iID), clsEnums.eSprache.German)
+            strBereich = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.GeometrieZusatzinfoKategorie, CStr(iID), clsEnums.eSprache.German)
             ' Collects each category once, compared trimmed and lower-cased. The SortedList orders
             ' the groups by that lowered key. Example: "Vegetation", "boden" and "Boden" give two
             ' groups, with "boden" first.
@@ -826,10 +826,10 @@ Public Class Gebiete_Details
             ' This second pass keeps the order of lDetails inside each category, so fields keep
             ' their configured order within a group.
             For Each iID In lDetails
-                strBereich = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Dataset_Details_Kategorie, CStr(iID), clsEnums.eSprache.German)
+                strBereich = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.GeometrieZusatzinfoKategorie, CStr(iID), clsEnums.eSprache.German)
                 If strBereich.Trim.ToLower = strCatKey.Trim.ToLower Then
 
-                    strKategorie = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Dataset_Details_Kriterium, CStr(iID), clsEnums.eSprache.German)
+                    strKategorie = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.GeometrieZusatzinfo, CStr(iID), clsEnums.eSprache.German)
                     strWert = Ort.Details.GetWertText(iID)
 
                     iIndex = PropertyGridEx.Items.Add(strKategorie, strWert, True, GetPraefix(strBereich), "", True)
@@ -1379,7 +1379,7 @@ Public Class Gebiete_Details
 
                         Case NetTopologySuite.Geometries.OgcGeometryType.Polygon, NetTopologySuite.Geometries.OgcGeometryType.MultiPolygon
 
-                            _App.NetObjects.GISFunctions.GetAreaAndLength(Ort.Geometry, clsEnums.eEPSG_Systems.WGS84, dFlaeche_m2, dLaenge_m)
+                            _App.NetObjects.GISFunctions.GetAreaAndLength(Ort.Geometry, 4326, dFlaeche_m2, dLaenge_m)
                             ' Over 100 000 m the value shows in km with thousands separators. Over
                             ' 1 000 m it shows two decimals, e.g. 2 500 m becomes "2.50 km" with
                             ' the culture's decimal sign. Anything else shows in whole metres.
@@ -1407,7 +1407,7 @@ Public Class Gebiete_Details
 
                         Case NetTopologySuite.Geometries.OgcGeometryType.LineString, NetTopologySuite.Geometries.OgcGeometryType.MultiLineString
 
-                            _App.NetObjects.GISFunctions.GetAreaAndLength(Ort.Geometry, clsEnums.eEPSG_Systems.WGS84, dFlaeche_m2, dLaenge_m)
+                            _App.NetObjects.GISFunctions.GetAreaAndLength(Ort.Geometry, 4326, dFlaeche_m2, dLaenge_m)
                             If dLaenge_m > 100000 Then
                                 PropertyGridEx.Items.Add("Länge", NORNERIO.Standard.Components.clsGlobalFunctions.FormatTausendertrennzeichen(dLaenge_m / 1000) & " km", True, strPraefix_Geometrie, "", True)
                             ElseIf dLaenge_m > 1000 Then
@@ -1424,9 +1424,9 @@ Public Class Gebiete_Details
                             ' the first part and the last point of the last part.
                             PointWGS84 = New Coordinate(Ort.Geometry.Coordinates(0).X, Ort.Geometry.Coordinates(0).Y)
 							'Transform to view coordinate system
-							If _App.Optionen.ViewSettings.EPSG <> clsEnums.eEPSG_Systems.WGS84 Then
+							If _App.Optionen.ViewSettings.EPSG <> 4326 Then
 								' Projected only when the view system differs from WGS84.
-								_App.NetObjects.Projection.ProjectPoint(PointWGS84, clsEnums.eEPSG_Systems.WGS84, Application.Optionen.ViewSettings.EPSG)
+								_App.NetObjects.Projection.ProjectPoint(PointWGS84, 4326, Application.Optionen.ViewSettings.EPSG)
 							End If
 							If cs.HasDecimals = True Then
 								strWert = _App.NetObjects.GISFunctions.Dezimalgrad2GradString_Ex(PointWGS84.Y, True)
@@ -1440,8 +1440,8 @@ Public Class Gebiete_Details
 
 							PointWGS84 = New Coordinate(Ort.Geometry.Coordinates(Ort.Geometry.NumPoints - 1).X, Ort.Geometry.Coordinates(Ort.Geometry.NumPoints - 1).Y)
 							'Transform to view coordinate system
-							If _App.Optionen.ViewSettings.EPSG <> clsEnums.eEPSG_Systems.WGS84 Then
-								_App.NetObjects.Projection.ProjectPoint(PointWGS84, clsEnums.eEPSG_Systems.WGS84, Application.Optionen.ViewSettings.EPSG)
+							If _App.Optionen.ViewSettings.EPSG <> 4326 Then
+								_App.NetObjects.Projection.ProjectPoint(PointWGS84, 4326, Application.Optionen.ViewSettings.EPSG)
 							End If
 							If cs.HasDecimals = True Then
 								strWert = _App.NetObjects.GISFunctions.Dezimalgrad2GradString_Ex(PointWGS84.Y, True)
@@ -1464,11 +1464,11 @@ Public Class Gebiete_Details
                 If strWert.Trim <> "" Then PropertyGridEx.Items.Add("Bemerkung", Ort.Bemerkung, True, strPraefix_Bemerkung, "", True)
 
                 'Betreuer
-                strWert = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.User_Prename_Surename, Ort.GUID_Betreuer, clsEnums.eSprache.German)
+                strWert = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Beobachter, Ort.GUID_Betreuer, clsEnums.eSprache.German)
                 If strWert.Trim <> "" Then PropertyGridEx.Items.Add("Betreuer", strWert.Trim, True, strPraefix_Bemerkung, "", True)
 
                 'Gewässertyp
-                strWert = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Waters, CStr(Ort.ID_Gewaessertyp), clsEnums.eSprache.German)
+                strWert = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Gewaessertyp, CStr(Ort.ID_Gewaessertyp), clsEnums.eSprache.German)
                 If strWert.Trim <> "" Then PropertyGridEx.Items.Add("Gewässertyp", strWert.Trim, True, strPraefix_Bemerkung, "", True)
 
                 'Gewaesser
@@ -1476,27 +1476,27 @@ Public Class Gebiete_Details
                 If strWert.Trim <> "" Then PropertyGridEx.Items.Add("Gewaesser", strWert.Trim, True, strPraefix_Bemerkung, "", True)
 
                 'Kastentyp
-                strWert = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Boxes, CStr(Ort.ID_Kastentyp), clsEnums.eSprache.German)
+                strWert = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Kastentyp, CStr(Ort.ID_Kastentyp), clsEnums.eSprache.German)
                 If strWert.Trim <> "" Then PropertyGridEx.Items.Add("Kastentyp", strWert.Trim, True, strPraefix_Bemerkung, "", True)
 
                 'Landschaftstyp
-                strWert = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.LandscapeTypes, CStr(Ort.ID_Landschaftstyp), clsEnums.eSprache.German)
+                strWert = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Landschaftstyp, CStr(Ort.ID_Landschaftstyp), clsEnums.eSprache.German)
                 If strWert.Trim <> "" Then PropertyGridEx.Items.Add("Landschaftstyp", strWert.Trim, True, strPraefix_Bemerkung, "", True)
 
                 'Naturraum
-                strWert = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Dataset_Naturraum_Naturraum, CStr(Ort.ID_Naturraum), clsEnums.eSprache.German)
+                strWert = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.UserRefList, CStr(Ort.ID_Naturraum), clsEnums.eSprache.German)
                 If strWert.Trim <> "" Then PropertyGridEx.Items.Add("Naturraum", strWert.Trim, True, strPraefix_Bemerkung, "", True)
 
                 'Einzugsgebiet
-                strWert = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Dataset_Einzugsgebiet_Einzugsgebiet, CStr(Ort.ID_Einzugsgebiet), clsEnums.eSprache.German)
+                strWert = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.UserRefList, CStr(Ort.ID_Einzugsgebiet), clsEnums.eSprache.German)
                 If strWert.Trim <> "" Then PropertyGridEx.Items.Add("Einzugsgebiet", strWert.Trim, True, strPraefix_Bemerkung, "", True)
 
                 'OrtStatus
-                strWert = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.SiteStatus, CStr(Ort.ID_Status), clsEnums.eSprache.German)
+                strWert = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.UserRefList, CStr(Ort.ID_Status), clsEnums.eSprache.German)
                 If strWert.Trim <> "" Then PropertyGridEx.Items.Add("Ortsstatus", strWert.Trim, True, strPraefix_Bemerkung, "", True)
 
 				'Biberrevierdetail
-				strWert = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Dataset_Biberrevierdetail_Biberrevierdetail, CStr(Ort.ID_Biberrevierdetail), clsEnums.eSprache.German)
+				strWert = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.UserRefList, CStr(Ort.ID_Biberrevierdetail), clsEnums.eSprache.German)
 				If strWert.Trim <> "" Then PropertyGridEx.Items.Add("Biberrevierdetail", strWert.Trim, True, strPraefix_Bemerkung, "", True)
 
 				strWert = ""
@@ -1657,7 +1657,7 @@ Public Class Gebiete_Details
         If _App.NetObjects.LockItems.Item_Locked(GUID_Ort) = True Then Return False
 
         'darf editieren?
-        If _App.User.HasRights(clsEnums.eUserRights.KorrekturItemHasLock, CStr(_App.User.GetGUID_User(GUID_Ort, clsUser.eTableType.Korrektur)), "") Then Return True 'Nutzer ist betreuer
+        If _App.User.HasRights(clsEnums.eUserRights.eEdit, CStr(_App.User.GetGUID_User(GUID_Ort, clsUser.eTableType.Orte)), "") Then Return True 'Nutzer ist betreuer
         If _App.User.EditKorrekturItems = True Then Return True
         Return False
 
@@ -1904,10 +1904,10 @@ Public Class Gebiete_Details
         'Aktuell verwendete Spalten
         '**************************
 
-        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.OrtsDetails)
+        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.OrteDetailFields)
 		lVisible = Ort.Details.VisibleFields
 		lNew = Ort.Details.GetVisibleFieldsDB
-		dt = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.OrtsDetails)
+		dt = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.OrteDetailFields)
 
         With _ColSelection
             For Each oDatarow In dt.Rows
@@ -1946,7 +1946,7 @@ Public Class Gebiete_Details
 
         'Daten einlesen
         '**************
-        astr = _ColSelection.SelectedNames(True)
+        astr = _ColSelection.CheckedItems(True)
         ' Non-numeric names are skipped. The result replaces the visible field list entirely, so
         ' an empty selection hides every field.
         For Each str In astr
@@ -2029,7 +2029,7 @@ Public Class Gebiete_Details
 
     Private Sub cmdShowDetails_Click(sender As Object, e As EventArgs) Handles cmdShowDetails.Click
 
-		Dim p As Point
+		Dim p As System.Drawing.Point
 
 		' Opens just below the header's right edge (the header is 22 pixels high) and drops down
 		' to the left.

@@ -113,7 +113,7 @@ Partial Public Class Gebiete_List
                     If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(sDB.Replace("Ermittle Regionen: ID_Regionstyp: ", "")) Then
                         ' Recalculation happens inside text formatting, so it repeats each time
                         ' the grid asks for this cell's text while the marker stays in the field.
-                        _App.NetObjects.Functions.UpdateRegionen(_App, rowData.ParentRecord)
+                        ' set aside: clsFunctions has no UpdateRegionen (region recalculation of a row) in this version: _App.NetObjects.Functions.UpdateRegionen(_App, rowData.ParentRecord)
                     End If
                 End If
             End If
@@ -122,7 +122,7 @@ Partial Public Class Gebiete_List
                 ' Unlike the region marker, only the prefix is checked here and no id has to
                 ' follow.
                 If sDB.StartsWith("Ermittle Ortstypen") Then
-                    _App.NetObjects.Functions.UpdateOrtstypen(_App, rowData.ParentRecord)
+                    ' set aside: clsFunctions has no UpdateOrtstypen (place-type recalculation of a row) in this version: _App.NetObjects.Functions.UpdateOrtstypen(_App, rowData.ParentRecord)
                 End If
             End If
 

@@ -435,7 +435,7 @@ Partial Public Class Gebiete_List
         End If
     End Sub
 
-    Public Sub Dispose()
+    Public Overloads Sub Dispose()
         ' The grid is unbound before the dataset is disposed, so it no longer points at disposed
         ' data.
         GridGroupingControl.DataSource = Nothing

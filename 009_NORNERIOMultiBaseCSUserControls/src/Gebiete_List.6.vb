@@ -35,7 +35,7 @@ Partial Public Class Gebiete_List
         End If
 
         Select Case CType(MenuID, Integer)
-            Case cCMenu_List_Add
+            Case cCMenu_List_AddOrtstyp
                 Dim s As New List(Of String)
 
                 ' Exits before the wait cursor is set, so this path needs no cursor reset.
@@ -56,10 +56,10 @@ Partial Public Class Gebiete_List
                         Case "{279CA18A-72CD-42F2-9169-01E9916811BB}"      'Gemeinde
                         Case "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"      'Schutzgebiet
                         Case Else
-                            ' A row must also pass Me(..., False) before it is collected. Me
+                            ' A row must also pass CanEdit(..., False) before it is collected. CanEdit
                             ' receives the raw cell text, while the list receives the
                             ' FormatGUID_Std form.
-                            If Me(GridGroupingControl.Table.SelectedRecords(i).Record.GetData.Item("GUID_Ort").ToString, False) = True Then
+                            If CanEdit(GridGroupingControl.Table.SelectedRecords(i).Record.GetData.Item("GUID_Ort").ToString, False) = True Then
                                 s.Add(FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(i).Record.GetData.Item("GUID_Ort").ToString))
                             End If
                     End Select
@@ -70,7 +70,7 @@ Partial Public Class Gebiete_List
                 If s.Count = 0 Then Exit Sub
                 AddOrtstypen(s)
 
-            Case cCMenu_List_Search_by_Map
+            Case cCMenu_List_SpatialQuery
 
                 If GridGroupingControl.Table.SelectedRecords.Count = 0 Then
                     Exit Sub
@@ -79,21 +79,21 @@ Partial Public Class Gebiete_List
                 ' Works on the selection as a whole, with no administrative entries removed here.
                 DoSpatialQueryFromSelectedItems()
 
-            Case cCMenu_List_Copy
+            Case cCMenu_List_CopyValue
                 ' Copies the cell value under the context-menu click, not the selection.
                 ' Clipboard.SetText throws on an empty string, so a blank cell raises an exception
                 ' here.
                 Clipboard.SetText(GridGroupingControl.LastContextMenuValue)
 
-            Case cCMenu_List_Copy_GUID
+            Case cCMenu_List_CopyKeyValues_GUID_Ort
 
                 CopyFieldValues("GUID_Ort")
 
-            Case cCMenu_List_Copy_Geometry_ID
+            Case cCMenu_List_CopyKeyValues_ID_Ort_FFH_BFN
 
                 CopyFieldValues("ID_Ort_FFH_BFN")
 
-            Case cCMenu_List_CopyGeometry
+            Case cCMenu_List_CopyGeometrie
                 ' Single-record commands: any other count, zero or several rows, ends the command
                 ' silently.
                 If GridGroupingControl.Table.SelectedRecords.Count <> 1 Then Exit Sub
@@ -166,7 +166,7 @@ Partial Public Class Gebiete_List
                 Me.Cursor = Cursors.Default
                 If s.Count = 0 Then Exit Sub
                 ClearGeometrys(s)
-            Case cCMenu_List_Copy_Geometry_Base64String
+            Case cCMenu_List_CopyGeometryBase64String
                 If GridGroupingControl.Table.SelectedRecords.Count <> 1 Then Exit Sub
                 Dim GUID_Ort As String = FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(0).Record.GetData.Item("GUID_Ort").ToString)
                 Select Case GUID_Ort
@@ -179,7 +179,7 @@ Partial Public Class Gebiete_List
                     Case Else
                         CopyGeometryBase64String(GUID_Ort)
                 End Select
-            Case cCMenu_List_Copy_GeometryWKT
+            Case cCMenu_List_CopyGeometrieWKT
                 If GridGroupingControl.Table.SelectedRecords.Count <> 1 Then Exit Sub
                 Dim GUID_Ort As String = FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(0).Record.GetData.Item("GUID_Ort").ToString)
                 Select Case GUID_Ort.Trim.ToLower
@@ -193,10 +193,10 @@ Partial Public Class Gebiete_List
                         CopyGeometryWKT(GUID_Ort)
                 End Select
 
-            Case cCMenu_List_Remove
+            Case cCMenu_List_DeleteOrt
                 DeleteSelected()
 
-            Case cCMenu_List_Edit
+            Case cCMenu_List_EditOrt
                 If GridGroupingControl.Table.SelectedRecords.Count <> 1 Then Exit Sub
                 Dim GUID_Ort As String = FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(0).Record.GetData.Item("GUID_Ort").ToString)
                 Select Case GUID_Ort.Trim.ToLower
@@ -210,7 +210,7 @@ Partial Public Class Gebiete_List
                         RaiseEvent EditOrt(GUID_Ort)
                 End Select
 
-            Case cCMenu_List_Edit_Records
+            Case cCMenu_List_EditData
                 ' The filtered list goes to EditItems with eEditDataModeOrte.Texte. This branch
                 ' has no count check after the loop, so an empty list is passed on too.
                 Dim s As New List(Of String)
@@ -235,7 +235,7 @@ Partial Public Class Gebiete_List
                 Next
                 RaiseEvent EditItems(s, eEditDataModeOrte.Texte, "", Nothing, False)
 
-            Case cCMenu_List_Edit_Bvk
+            Case cCMenu_List_EditFilesAdd
                 ' Same exclusion as above. The resulting list goes to FilesAdd without a count
                 ' check.
                 Dim s As New List(Of String)
@@ -260,7 +260,7 @@ Partial Public Class Gebiete_List
                 Next
                 FilesAdd(s)
 
-            Case cCMenu_List_Select_BVK
+            Case cCMenu_List_EditFilesSelect
                 ' Same exclusion as above. The resulting list goes to FilesSelect without a count
                 ' check.
                 Dim s As New List(Of String)
@@ -285,7 +285,7 @@ Partial Public Class Gebiete_List
                 Next
                 FilesSelect(s)
 
-            Case cCMenu_List_EditType
+            Case cCMenu_List_EditOrtstyp
                 If GridGroupingControl.Table.SelectedRecords.Count <> 1 Then Exit Sub
                 Dim GUID_Ort As String = FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(0).Record.GetData.Item("GUID_Ort").ToString)
                 Select Case GUID_Ort.Trim.ToLower
@@ -362,7 +362,7 @@ Partial Public Class Gebiete_List
                 Next
                 RaiseEvent EditItems(s, eEditDataModeOrte.ReloadNewItems, "", Nothing, False)
 
-            Case cCMenu_List_DownloadCloud
+            Case cCMenu_List_EditCloud_Reset_Upload
 
                 If GridGroupingControl.Table.SelectedRecords.Count = 0 Then
                     Exit Sub
@@ -378,7 +378,7 @@ Partial Public Class Gebiete_List
                 Next
                 ResetCloudUpload(GUIDs)
 
-            Case cCMenu_List_UploadCloud
+            Case cCMenu_List_EditCloud_Reset_Download
 
                 If GridGroupingControl.Table.SelectedRecords.Count = 0 Then
                     Exit Sub
@@ -394,7 +394,7 @@ Partial Public Class Gebiete_List
                 ResetCloudDownload(GUIDs)
 
 
-            Case cCMenu_List_Group_Copy
+            Case cCMenu_List_SetFilter
                 Dim f As String
                 ' LastContextMenuColIndex is an index into VisibleColumns, so hidden columns do
                 ' not count when the column name is resolved.
@@ -403,7 +403,7 @@ Partial Public Class Gebiete_List
                 ' replace them.
                 GridGroupingControl.TableDescriptor.RecordFilters.Add(f, Syncfusion.Grouping.FilterCompareOperator.Like, GridGroupingControl.LastContextMenuValue)
 
-            Case cCMenu_List_EditShape
+            Case cCMenu_List_SetGeometrieByGPX
                 ' Single-record geometry commands apply the case-insensitive exclusion, then a
                 ' second gate through Me.
                 If GridGroupingControl.Table.SelectedRecords.Count <> 1 Then Exit Sub
@@ -416,14 +416,14 @@ Partial Public Class Gebiete_List
                     Case "{279CA18A-72CD-42F2-9169-01E9916811BB}".ToLower      'Gemeinde
                     Case "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}".ToLower      'Schutzgebiet
                     Case Else
-                        ' The event is raised only when Me(GUID_Ort, True) returns True. Otherwise
+                        ' The event is raised only when CanEdit(GUID_Ort, True) returns True. Otherwise
                         ' the command ends with no message from this code.
-                        If Me(GUID_Ort, True) = True Then
+                        If CanEdit(GUID_Ort, True) = True Then
                             RaiseEvent SetNewGeometrieByGPX(GUID_Ort)
                         End If
                 End Select
 
-            Case cCMenu_List_EditShape2
+            Case cCMenu_List_SetGeometrieByKML
                 If GridGroupingControl.Table.SelectedRecords.Count <> 1 Then Exit Sub
                 Dim GUID_Ort As String = FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(0).Record.GetData.Item("GUID_Ort").ToString)
                 Select Case GUID_Ort.Trim.ToLower
@@ -434,12 +434,12 @@ Partial Public Class Gebiete_List
                     Case "{279CA18A-72CD-42F2-9169-01E9916811BB}".ToLower      'Gemeinde
                     Case "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}".ToLower      'Schutzgebiet
                     Case Else
-                        If Me(GUID_Ort, True) = True Then
+                        If CanEdit(GUID_Ort, True) = True Then
                             RaiseEvent SetNewGeometrieByKML(GUID_Ort)
                         End If
                 End Select
 
-            Case cCMenu_List_StartEditShape
+            Case cCMenu_List_SetGeometrieByDigi
                 If GridGroupingControl.Table.SelectedRecords.Count <> 1 Then Exit Sub
                 Dim GUID_Ort As String = FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(0).Record.GetData.Item("GUID_Ort").ToString)
                 Select Case GUID_Ort.Trim.ToLower
@@ -450,12 +450,12 @@ Partial Public Class Gebiete_List
                     Case "{279CA18A-72CD-42F2-9169-01E9916811BB}".ToLower      'Gemeinde
                     Case "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}".ToLower      'Schutzgebiet
                     Case Else
-                        If Me(GUID_Ort, True) = True Then
+                        If CanEdit(GUID_Ort, True) = True Then
                             RaiseEvent SetNewGeometrieByDigitalisieren(GUID_Ort)
                         End If
                 End Select
 
-            Case cCMenu_List_EditGeometryShapefile
+            Case cCMenu_List_SetGeometrieByShape
                 If GridGroupingControl.Table.SelectedRecords.Count <> 1 Then Exit Sub
                 Dim GUID_Ort As String = FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(0).Record.GetData.Item("GUID_Ort").ToString)
                 Select Case GUID_Ort.Trim.ToLower
@@ -466,7 +466,7 @@ Partial Public Class Gebiete_List
                     Case "{279CA18A-72CD-42F2-9169-01E9916811BB}".ToLower      'Gemeinde
                     Case "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}".ToLower      'Schutzgebiet
                     Case Else
-                        If Me(GUID_Ort, True) = True Then
+                        If CanEdit(GUID_Ort, True) = True Then
                             RaiseEvent SetNewGeometrieByShape(GUID_Ort)
                         End If
                 End Select
@@ -567,7 +567,7 @@ Partial Public Class Gebiete_List
                 If _App.NetObjects.ListOfItems.ListItems("OrteUndGebiete").Count = 0 Then Exit Sub
                 RaiseEvent ShowInGmapMap("OrteUndGebiete")
 
-            Case cCMenu_List_ShowAllChildsInGmapMap
+            Case cCMenu_List_ShowInGMapMapWithChilds
                 Dim s As New List(Of String)
                 Dim Item As String
 
@@ -610,7 +610,7 @@ Partial Public Class Gebiete_List
                 RaiseEvent ShowInGmapMap("OrteUndGebiete")
 
 
-            Case cCMenu_List_Daten_alle_Dateien_exportieren
+            Case cCMenu_List_ExportFiles
                 Dim s As New List(Of String)
 
                 If GridGroupingControl.Table.SelectedRecords.Count = 0 Then
@@ -668,7 +668,7 @@ Partial Public Class Gebiete_List
                     Case Else
                         RaiseEvent ExportShapeFile(s, GetShapeFieldList(s))
                 End Select
-            Case cCMenu_List_Daten_Orte_hinzufügen
+            Case cCMenu_List_SearchBeobachtungen
                 Dim s As New List(Of String)
 
                 If GridGroupingControl.Table.SelectedRecords.Count = 0 Then
@@ -694,7 +694,7 @@ Partial Public Class Gebiete_List
 
                 RaiseEvent SearchBeobachtungen(s)
 
-            Case cCMenu_List_Daten_Orte_und_Kindorte_hinzufügen
+            Case cCMenu_List_SearchBeobachtungenWithChilds
                 Dim s As New List(Of String)
 
                 If GridGroupingControl.Table.SelectedRecords.Count = 0 Then
@@ -721,7 +721,7 @@ Partial Public Class Gebiete_List
 
                 RaiseEvent SearchBeobachtungen(s)
 
-            Case cCMenu_List_SaveTable
+            Case cCMenu_List_ExportExcel
                 ' Filter index 1 preselects the .xlsx entry, and the proposed file name is
                 ' "OrteUndGebiete.xlsx".
                 Dim f As String = _App.ShowSaveFileDialog("Daten speichern", cRegistryName, "LastExportXLSX", "Microsoft Excel-Dateien (*.xlsx)|*.xlsx|OpenDocument Spreadsheet (*.ods)|*.ods", 1, ".xlsx", "OrteUndGebiete.xlsx")
@@ -732,7 +732,7 @@ Partial Public Class Gebiete_List
                     MessageBox.Show("Die Liste wurde erfolgreich gespeichert.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
 
-            Case cCMenu_List_Add_GUID_Orte_Export
+            Case cCMenu_List_AddForExport
                 Dim s As New List(Of String)
 
                 If GridGroupingControl.Table.SelectedRecords.Count = 0 Then
@@ -756,7 +756,7 @@ Partial Public Class Gebiete_List
                 ' Repaints the grid after the export list in _App has changed.
                 Me.GridGroupingControl.Refresh()
 
-            Case cCMenu_List_Add_GUIDS_Orte_and_sub_groups_Export
+            Case cCMenu_List_AddForExportWithChilds
                 Dim s As New List(Of String)
 
                 If GridGroupingControl.Table.SelectedRecords.Count = 0 Then
@@ -782,7 +782,7 @@ Partial Public Class Gebiete_List
                 _App.Add_GUID_Orte_Export(s)
                 Me.GridGroupingControl.Refresh()
 
-            Case cCMenu_List_Remove_GUID_Orte_Export
+            Case cCMenu_List_RemoveForExport
                 Dim s As New List(Of String)
 
                 If GridGroupingControl.Table.SelectedRecords.Count = 0 Then
@@ -805,7 +805,7 @@ Partial Public Class Gebiete_List
                 _App.Remove_GUID_Orte_Export(s)
                 Me.GridGroupingControl.Refresh()
 
-            Case cCMenu_List_Remove_GUIDS_Orte_and_sub_groups_Export
+            Case cCMenu_List_RemoveForExportWithChilds
                 Dim s As New List(Of String)
 
                 If GridGroupingControl.Table.SelectedRecords.Count = 0 Then
@@ -833,13 +833,13 @@ Partial Public Class Gebiete_List
                 Me.GridGroupingControl.Refresh()
 
 
-            Case cCMenu_List_Clear_GUID_Orte_Export
+            Case cCMenu_List_ClearForExport
                 ' Clears the whole list without a selection check or confirmation.
                 _App.Clear_GUID_Orte_Export()
                 Me.GridGroupingControl.Refresh()
 
 
-            Case cCMenu_List_Remove_Lock_Status
+            Case cCMenu_List_AenderungsschutzAus
                 Dim Meldung As String = ""
                 ' The rights check comes before the selection check, so a user without rights sees
                 ' the message even with nothing selected. OrElse skips HasRights when
@@ -878,7 +878,7 @@ Partial Public Class Gebiete_List
                 End If
 
 
-            Case cCMenu_List_Set_Lock_Status
+            Case cCMenu_List_AenderungsschutzEin
                 Dim Meldung As String = ""
                 ' Same rights rule as for removing the lock.
                 If _App.UserRights.AllowLockItems = False OrElse _App.User.HasRights(eUserRights.eEditLockStatus, "", Meldung, "") = False Then
@@ -910,7 +910,7 @@ Partial Public Class Gebiete_List
                 RaiseEvent SetLockStatus(s, True)
 
 
-            Case cCMenu_List_Remove_OffiziellStatus
+            Case cCMenu_List_OffiziellAus
                 Dim Meldung As String = ""
                 ' An ID_Owner of zero or less refuses the change regardless of HasRights, which
                 ' OrElse then does not call.
@@ -942,7 +942,7 @@ Partial Public Class Gebiete_List
 
                 RaiseEvent SetOffiziellStatus(s, False)
 
-            Case cCMenu_List_Set_OffiziellStatus
+            Case cCMenu_List_OffiziellEin
                 Dim Meldung As String = ""
                 ' Same rights rule as for removing the official status.
                 If _App.UserRights.ID_Owner <= 0 OrElse _App.User.HasRights(eUserRights.eEditOffiziellStatus, "", Meldung, "") = False Then
@@ -973,17 +973,17 @@ Partial Public Class Gebiete_List
                 RaiseEvent SetOffiziellStatus(s, True)
 
 
-            Case cCMenu_List_Filter_ShowAllText
+            Case cCMenu_FilterBar_ClearFilter
                 ' Replaces the filter text with the bare "WHERE " prefix.
                 FilterBar.FilterText = "WHERE "
-            Case cCMenu_List_Filter_FontsizeSmall
+            Case cCMenu_FilterBar_FontSize_Small
                 FilterBar.FontSize = Standard.Controls.FilterBar.eFontSize.Small
-            Case cCMenu_List_Filter_FontsizeMedium
+            Case cCMenu_FilterBar_FontSize_Medium
                 FilterBar.FontSize = Standard.Controls.FilterBar.eFontSize.Medium
-            Case cCMenu_List_Filter_FontsizeLarge
+            Case cCMenu_FilterBar_FontSize_Large
                 FilterBar.FontSize = Standard.Controls.FilterBar.eFontSize.Large
 
-            Case cCMenu_List_Filter_CountRecords
+            Case cCMenu_FilterBar_CountItems
                 Dim txt As String
                 Dim i As Int32
 
@@ -1005,7 +1005,7 @@ Partial Public Class Gebiete_List
                 MessageBox.Show(txt, _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
 
                 '2015-06-28
-            Case cCMenu_List_Filter_ShowLastSQL
+            Case cCMenu_FilterBar_ShowLastSQLStatement
                 Dim Str As String = Orte.LastQueryString
                 Dim frm As Standard.Components.Forms.frmInputExt
 
@@ -1025,50 +1025,50 @@ Partial Public Class Gebiete_List
                     End With
                 End If
 
-            Case cCMenu_List_Filter_LoadSQL
+            Case cCMenu_FilterBar_LoadSQLStatement
                 RaiseEvent SQLStatement_Load()
 
-            Case cCMenu_List_Filter_SaveSQL
+            Case cCMenu_FilterBar_SaveSQLStatement
                 '2013-07-25
                 RaiseEvent SQLStatement_Save(Me.FilterBar.FilterText)
 
-            Case cCMenu_List_Filter_ShowSQL
+            Case cCMenu_FilterBar_ShowSQLStatements
                 RaiseEvent SQLStatement_Show()
 
-            Case cCMenu_List_Filter_ShowSQLSyntaxColored
+            Case cCMenu_FilterBar_SyntaxCheck
                 ' Toggles the stored setting, saves it with Store, then calls RefreshDesign so
                 ' this list picks up the change at once.
                 _App.Optionen.AppSettings.SQLStatement_Synatxkorrektur = Not (_App.Optionen.AppSettings.SQLStatement_Synatxkorrektur)
                 _App.Optionen.AppSettings.Store()
                 Me.RefreshDesign()
 
-            Case cCMenu_List_Filter_Reset
+            Case cCMenu_FilterBar_ResetFilter
                 Me.ResetFilter()
 
             ' These recognised IDs do nothing in this handler. Numeric Tags that match no Case
             ' also end without any action.
-            Case cCMenu_List_Daten_eigene_Dateien_exportieren
+            ' set aside: no such menu command in this version: Case cCMenu_List_Daten_eigene_Dateien_exportieren
 
-            Case cCMenu_List_Daten_exportieren, cCMenu_List_Daten_exportieren2, cCMenu_List_Daten_Vollständigkeit_exportieren, cCMenu_List_Daten_exelistiert_exportieren
+            ' set aside: no such menu command in this version: Case cCMenu_List_Daten_exportieren, cCMenu_List_Daten_exportieren2, cCMenu_List_Daten_Vollständigkeit_exportieren, cCMenu_List_Daten_exelistiert_exportieren
 
-            Case cCMenu_List_Edit_Unlisted
-            Case cCMenu_List_Edit2
-            Case cCMenu_List_RemoveAndEdit
-            Case cCMenu_List_Daten_Beobachtungen_hinzufügen
-            Case cCMenu_List_Daten_Beobachtungen_und_Kindorte_hinzufügen
-            Case cCMenu_List_AddOrtAsShapefile
-            Case cCMenu_List_AddShapeAsItem
-            Case cCMenu_List_DeleteShapeInDB
-            Case cCMenu_List_ExportShapefile2
-            Case cCMenu_List_DownloadAllFilesForLink
-            Case cCMenu_List_LoadGeometriesToMap
-            Case cCMenu_List_ShowInMap2
-            Case cCMenu_List_RemoveFromMap
-            Case cCMenu_List_Copy_Row
-            Case cCMenu_List_Import_Shape_to_all_child_items
-            Case cCMenu_List_Change_Orgine_ID
-            Case cCMenu_List_Export.ComposeAllFilesExport
-            Case cCMenu_List_Export.WFS
+            ' set aside: no such menu command in this version: Case cCMenu_List_Edit_Unlisted
+            ' set aside: no such menu command in this version: Case cCMenu_List_Edit2
+            ' set aside: no such menu command in this version: Case cCMenu_List_RemoveAndEdit
+            ' set aside: no such menu command in this version: Case cCMenu_List_Daten_Beobachtungen_hinzufügen
+            ' set aside: no such menu command in this version: Case cCMenu_List_Daten_Beobachtungen_und_Kindorte_hinzufügen
+            ' set aside: no such menu command in this version: Case cCMenu_List_AddOrtAsShapefile
+            ' set aside: no such menu command in this version: Case cCMenu_List_AddShapeAsItem
+            ' set aside: no such menu command in this version: Case cCMenu_List_DeleteShapeInDB
+            ' set aside: no such menu command in this version: Case cCMenu_List_ExportShapefile2
+            ' set aside: no such menu command in this version: Case cCMenu_List_DownloadAllFilesForLink
+            ' set aside: no such menu command in this version: Case cCMenu_List_LoadGeometriesToMap
+            ' set aside: no such menu command in this version: Case cCMenu_List_ShowInMap2
+            ' set aside: no such menu command in this version: Case cCMenu_List_RemoveFromMap
+            ' set aside: no such menu command in this version: Case cCMenu_List_Copy_Row
+            ' set aside: no such menu command in this version: Case cCMenu_List_Import_Shape_to_all_child_items
+            ' set aside: no such menu command in this version: Case cCMenu_List_Change_Orgine_ID
+            ' set aside: no such menu command in this version: Case cCMenu_List_Export.ComposeAllFilesExport
+            ' set aside: no such menu command in this version: Case cCMenu_List_Export.WFS
 
         End Select
     End Sub

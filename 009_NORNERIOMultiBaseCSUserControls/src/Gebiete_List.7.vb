@@ -161,7 +161,7 @@ Partial Public Class Gebiete_List
             Next
 
             'Orte
-            oResult_Orte = _App.NetObjects.Functions.GetChildOrteList(oOrteGUIDs_Tmp, Me.Application)
+            oResult_Orte = _App.NetObjects.Functions.GetChildOrteList(oOrteGUIDs_Tmp, Me.Application, "", False)
             For Each strGUID_Ort As String In oResult_Orte
                 If oOrteGUIDs.Contains(NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(strGUID_Ort)) = True Then Continue For
 
@@ -184,7 +184,7 @@ Partial Public Class Gebiete_List
 
             'Orte von diesen Orten suchen
             oOrteGUIDs_Tmp = oResult_Orte
-            oResult_Orte = _App.NetObjects.Functions.GetChildOrteList(oOrteGUIDs_Tmp, Me.Application)
+            oResult_Orte = _App.NetObjects.Functions.GetChildOrteList(oOrteGUIDs_Tmp, Me.Application, "", False)
             For Each strGUID_Ort As String In oResult_Orte
                 If oOrteGUIDs.Contains(NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(strGUID_Ort)) = True Then Continue For
 
@@ -234,7 +234,7 @@ Partial Public Class Gebiete_List
                     .Add_GUID(strGUIDs)
                 Next
 
-                .FieldListType = clsShapeFieldList.eFieldListType.AllFields_WithOutVirtualFields
+                .FieldListType = clsShapeFieldList.eFieldListType.Orte
                 .IsInsertOrtsDetails = True
                 .IsInsertShapeData = True
                 .Init()
@@ -267,11 +267,11 @@ Partial Public Class Gebiete_List
     Private Sub PasteGeometryWKT(GUID_Ort As String)
 
         Dim strValue As String = ""
-        If Me.Contains(GUID_Ort, True) = False Then Exit Sub 'Neue Orte werden überlesen
+        If CanEdit(GUID_Ort, True) = False Then Exit Sub 'Neue Orte werden überlesen
         Dim oGeometry As Geometry
 
         'Geometrie einfügen
-        Dim InputForm As New NORNERIO.Standard.Components.Forms.frmInputExt(_App.Version.AppTitle, "WKT-Geometrie einfügen")
+        Dim InputForm As New NORNERIO.Standard.Components.Forms.frmInputExt(_App.Version.AppTitle, "WKT-Geometrie einfügen", "")
         With InputForm
             .Height = 300
             .IsShowCaption = False
@@ -308,7 +308,7 @@ Partial Public Class Gebiete_List
     ''' independently, so either can be pasted alone.
     ''' </summary>
     Private Sub PasteGeometry(GUID_Ort As String)
-        If Me.Contains(GUID_Ort, True) = False Then Exit Sub 'Neue Orte werden überlesen
+        If CanEdit(GUID_Ort, True) = False Then Exit Sub 'Neue Orte werden überlesen
 
         'Ort ermitteln...
         Dim oOrt As New clsOrt(_App, GUID_Ort, False)
@@ -436,7 +436,7 @@ Partial Public Class Gebiete_List
             'Anzahl prüfen
             Dim intCount As Integer = 0
             For Each strGUID As String In GUIDs
-                If Me.Contains(strGUID, False) = True Then intCount += 1
+                If CanEdit(strGUID, False) = True Then intCount += 1
             Next
             ' Nothing is shown when none of the GUIDs belongs to this list.
             If intCount = 0 Then Exit Sub
@@ -501,7 +501,7 @@ Partial Public Class Gebiete_List
                 End If
 
                 For Each strGUID As String In GUIDs
-                    If Me.Contains(strGUID, False) = True Then
+                    If CanEdit(strGUID, False) = True Then
 
                         oOrt = New clsOrt(_App, strGUID, False)
 

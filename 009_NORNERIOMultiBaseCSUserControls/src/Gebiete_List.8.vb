@@ -42,7 +42,7 @@ Partial Public Class Gebiete_List
 
         Dim ds As DataSet
         Dim t_Orte As clsOrte
-        Dim frm As frmInput
+        Dim frm As NORNERIO.Standard.Controls.DevEx.frmInput
         Dim iBuffer As Integer
         Dim SpatialQuery As clsSpatialQuery_Orte
         Dim Geometrie As NetTopologySuite.Geometries.Geometry
@@ -61,9 +61,9 @@ Partial Public Class Gebiete_List
         Next
 
         iBuffer = 0
-        frm = New frmInput()
+        frm = New NORNERIO.Standard.Controls.DevEx.frmInput()
         With frm
-            .Type = Eingabe.eType.DropDown
+            .InputType = NORNERIO.Standard.Controls.DevEx.frmInput.eInputType.ComboBoxMitEingabe
             .ClearItems()
             .AddItem(100, "100")
             .AddItem(250, "250")
@@ -165,7 +165,7 @@ Partial Public Class Gebiete_List
             If CanDelete(sGUID_Ort) Then
                 Dim t_Ort As New clsOrt(_App, sGUID_Ort)
                 If t_Ort.UseStatus.Sum = 0 Then
-                    If t_Ort.Delete Then
+                    If t_Ort.Delete("", False) Then
                         DeleteItem(sGUID_Ort)
                     End If
                 End If

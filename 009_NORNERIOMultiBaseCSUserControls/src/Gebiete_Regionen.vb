@@ -1,3 +1,4 @@
+Imports ComponentFactory.Krypton.Toolkit
 Imports System.ComponentModel
 
 Imports NORNERIO.MultiBaseCS.BaseClasses
@@ -33,11 +34,11 @@ Public Class Gebiete_Regionen
     ''' </summary>
     Private ReadOnly Property SearchRegionen() As frmSearchRegion
         Get
-            If Not _App.Objects.Exists(clsApplication_Objects.eObjects.SEARCHREGIONEN) Then
+            If Not _App.Objects.Exists(clsApplication_Objects.eObjects.SearchRegion) Then
                 Dim frmNew As New frmSearchRegion(_App)
-                _App.Objects.AddObject(clsApplication_Objects.eObjects.SEARCHREGIONEN, frmNew)
+                _App.Objects.AddObject(clsApplication_Objects.eObjects.SearchRegion, frmNew)
             End If
-            Return CType(_App.Objects.GetObject(clsApplication_Objects.eObjects.SEARCHREGIONEN), frmSearchRegion)
+            Return CType(_App.Objects.GetObject(clsApplication_Objects.eObjects.SearchRegion), frmSearchRegion)
         End Get
     End Property
 

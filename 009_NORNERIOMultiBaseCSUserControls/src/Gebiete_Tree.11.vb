@@ -106,7 +106,7 @@ Partial Public Class Gebiete_Tree
                     Case Else
                         ' The permission check runs only after the fixed-GUID filter and before
                         ' any write. A refusal exits without changing the node.
-                        If Me.IsItemGranted(BaseClasses.clsGlobalFunctions.FormatGUID_Std(s), True) = False Then Exit Sub
+                        If CanEdit(BaseClasses.clsGlobalFunctions.FormatGUID_Std(s), True) = False Then Exit Sub
 
                         Dim guids As New List(Of String) From {s}
 
@@ -154,7 +154,7 @@ Partial Public Class Gebiete_Tree
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
 
                     Case Else
-                        If Me.IsItemGranted(BaseClasses.clsGlobalFunctions.FormatGUID_Std(s), True) = False Then Exit Sub
+                        If CanEdit(BaseClasses.clsGlobalFunctions.FormatGUID_Std(s), True) = False Then Exit Sub
 
                         Dim guids As New List(Of String) From {s}
 
@@ -206,7 +206,7 @@ Partial Public Class Gebiete_Tree
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
 
                     Case Else
-                        If Me.IsItemGranted(BaseClasses.clsGlobalFunctions.FormatGUID_Std(s), True) = False Then Exit Sub
+                        If CanEdit(BaseClasses.clsGlobalFunctions.FormatGUID_Std(s), True) = False Then Exit Sub
 
                         Dim guids As New List(Of String) From {s}
 
@@ -246,7 +246,7 @@ Partial Public Class Gebiete_Tree
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
 
                     Case Else
-                        If Me.IsItemGranted(BaseClasses.clsGlobalFunctions.FormatGUID_Std(s), True) = False Then Exit Sub
+                        If CanEdit(BaseClasses.clsGlobalFunctions.FormatGUID_Std(s), True) = False Then Exit Sub
 
                         Dim guids As New List(Of String) From {s}
 
@@ -303,7 +303,7 @@ Partial Public Class Gebiete_Tree
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}"
 
                     Case Else
-                        If Me.IsItemGranted(s, True) Then
+                        If CanEdit(s, True) Then
                             RaiseEvent ImportGPXFile(s)
                         End If
 
@@ -321,7 +321,7 @@ Partial Public Class Gebiete_Tree
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}"
 
                     Case Else
-                        If Me.IsItemGranted(s, True) Then
+                        If CanEdit(s, True) Then
                             RaiseEvent ImportKMLFile(s)
                         End If
 
@@ -339,7 +339,7 @@ Partial Public Class Gebiete_Tree
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}"
 
                     Case Else
-                        If Me.IsItemGranted(s, True) Then
+                        If CanEdit(s, True) Then
                             ' 100007 and 100051 differ only in the second ImportShapeFile
                             ' argument, False here and True there.
                             RaiseEvent ImportShapeFile(s, False)
@@ -372,7 +372,7 @@ Partial Public Class Gebiete_Tree
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}"
 
                     Case Else
-                        If Me.IsItemGranted(s, True) Then
+                        If CanEdit(s, True) Then
                             RaiseEvent ImportShapeFile(s, True)
                         End If
 
@@ -401,7 +401,7 @@ Partial Public Class Gebiete_Tree
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}"
 
                     Case Else
-                        If Me.IsItemGranted(s, True) Then
+                        If CanEdit(s, True) Then
                             RaiseEvent ImportExcelFile(s)
                         End If
 
@@ -419,7 +419,7 @@ Partial Public Class Gebiete_Tree
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}"
 
                     Case Else
-                        If Me.IsItemGranted("", True) Then
+                        If CanEdit("", True) Then
                             RaiseEvent NewOrt(s)
                         End If
 
@@ -437,7 +437,7 @@ Partial Public Class Gebiete_Tree
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}"
 
                     Case Else
-                        If Me.IsItemGranted("", True) Then
+                        If CanEdit("", True) Then
 
                             ' The flag is raised only while the placeholder node is added,
                             ' expanded into view and selected. BeginEdit returns before the user
@@ -493,7 +493,7 @@ Partial Public Class Gebiete_Tree
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
 
                     Case Else
-                        If Me.IsItemGranted(s, True) = False Then Exit Sub
+                        If CanEdit(s, True) = False Then Exit Sub
 
                         Me.trvGebiete.LabelEdit = True
                         Me.trvGebiete.SelectedNode.BeginEdit()
@@ -512,7 +512,7 @@ Partial Public Class Gebiete_Tree
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
 
                     Case Else
-                        If Me.IsItemGranted(s, True) = False Then Exit Sub
+                        If CanEdit(s, True) = False Then Exit Sub
 
                         Dim guids As New List(Of String) From {s}
                         ' Converting a single tree node reuses the list helper by wrapping its
@@ -533,7 +533,7 @@ Partial Public Class Gebiete_Tree
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
 
                     Case Else
-                        If Me.IsItemGranted(s, True) Then
+                        If CanEdit(s, True) Then
                             RaiseEvent SetNewGeometrieByShape(s)
                         End If
 
@@ -551,7 +551,7 @@ Partial Public Class Gebiete_Tree
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
 
                     Case Else
-                        If Me.IsItemGranted(s, True) Then
+                        If CanEdit(s, True) Then
                             RaiseEvent SetNewGeometrieByGPX(s)
                         End If
 
@@ -569,7 +569,7 @@ Partial Public Class Gebiete_Tree
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
 
                     Case Else
-                        If Me.IsItemGranted(s, True) Then
+                        If CanEdit(s, True) Then
                             RaiseEvent SetNewGeometrieByKML(s)
                         End If
 
@@ -587,7 +587,7 @@ Partial Public Class Gebiete_Tree
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
 
                     Case Else
-                        If Me.IsItemGranted(s, True) Then
+                        If CanEdit(s, True) Then
                             RaiseEvent SetNewGeometrieByDigitalisieren(s)
                         End If
 
@@ -1006,7 +1006,7 @@ Partial Public Class Gebiete_Tree
                             ' argument; the single-item cases pass True. Records without
                             ' permission are dropped without a message, and the action runs only
                             ' on what remains.
-                            If Me.IsItemGranted(BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString), False) = True Then guids.Add(BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString))
+                            If CanEdit(BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString), False) = True Then guids.Add(BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString))
 
                     End Select
 
@@ -1034,7 +1034,7 @@ Partial Public Class Gebiete_Tree
                         Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
 
                         Case Else
-                            If Me.IsItemGranted(BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString), False) = True Then guids.Add(BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString))
+                            If CanEdit(BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString), False) = True Then guids.Add(BaseClasses.clsGlobalFunctions.FormatGUID_Std(Me.GridGroupingControl.Table.SelectedRecords(i).Record.GetData().Item("GUID_Ort").ToString))
 
                     End Select
 
@@ -1123,7 +1123,7 @@ Partial Public Class Gebiete_Tree
             Case 200009
                 ' New places from the list are created below the GUID currently loaded into the
                 ' list, not below a selected record, so this works with no row selected.
-                If Me.IsItemGranted(_ListView_LoadedGUID, True) Then
+                If CanEdit(_ListView_LoadedGUID, True) Then
                     RaiseEvent NewOrt(BaseClasses.clsGlobalFunctions.FormatGUID_Std(_ListView_LoadedGUID))
                 End If
 
@@ -1215,7 +1215,7 @@ Partial Public Class Gebiete_Tree
                 Me.Cursor = Cursors.Default
 
                 If guids.Count = 0 Then Exit Sub
-                RaiseEvent SearchSpatialOrte(clsEnums.eSearchSpatialOrte.Touches, guids)
+                RaiseEvent SearchSpatialOrte(clsEnums.eSearchSpatialOrte.Intersects, guids)
 
             Case 200067
                 Dim guids As New List(Of String)
@@ -1237,7 +1237,7 @@ Partial Public Class Gebiete_Tree
                 Me.Cursor = Cursors.Default
 
                 If guids.Count = 0 Then Exit Sub
-                RaiseEvent SearchSpatialOrte(clsEnums.eSearchSpatialOrte.Within, guids)
+                RaiseEvent SearchSpatialOrte(clsEnums.eSearchSpatialOrte.Contains, guids)
 
             Case 200066
                 Dim guids As New List(Of String)
@@ -1326,7 +1326,7 @@ Partial Public Class Gebiete_Tree
                         Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
 
                         Case Else
-                            If Me.IsItemGranted(ID_Ort_t, False) Then
+                            If CanEdit(ID_Ort_t, False) Then
                                 Select Case BaseClasses.clsGlobalFunctions.NZ(record.Item("ID_Verwendung"), "")
                                     Case -2
                                         guidsD.Add(ID_Ort_t)
@@ -1376,7 +1376,7 @@ Partial Public Class Gebiete_Tree
                             ' counts as 0, that is False, so such a record is skipped without a
                             ' message.
                             If CBool(BaseClasses.clsGlobalFunctions.NZ(record.Item("Flag_Group"), 0)) Then
-                                If Me.IsItemGranted(ID_Ort_t, False) Then
+                                If CanEdit(ID_Ort_t, False) Then
                                     ' Transitions: 0 becomes -1 and -3 becomes -2. The two targets
                                     ' need separate SetVerwendung calls, so records are sorted
                                     ' into two lists by their current value. Records with any
@@ -1425,7 +1425,7 @@ Partial Public Class Gebiete_Tree
                         Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
 
                         Case Else
-                            If Me.IsItemGranted(ID_Ort_t, False) Then guids.Add(ID_Ort_t)
+                            If CanEdit(ID_Ort_t, False) Then guids.Add(ID_Ort_t)
 
                     End Select
 
@@ -1441,7 +1441,7 @@ Partial Public Class Gebiete_Tree
                 Else
                     ' 200043 and 200046 raise the same event. The only difference is the edit
                     ' mode, Overwrite here and Append there.
-                    RaiseEvent EditItems(guids, clsEnums.eEditDataModeOrte.Overwrite, "", clsEnums.eEditDataFieldOrte.None, False)
+                    RaiseEvent EditItems(guids, clsEnums.eEditDataModeOrte.Daten, "", Nothing, False)
                 End If
 
             Case 200046
@@ -1456,7 +1456,7 @@ Partial Public Class Gebiete_Tree
                         Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
 
                         Case Else
-                            If Me.IsItemGranted(ID_Ort_t, False) Then guids.Add(ID_Ort_t)
+                            If CanEdit(ID_Ort_t, False) Then guids.Add(ID_Ort_t)
 
                     End Select
 
@@ -1467,7 +1467,7 @@ Partial Public Class Gebiete_Tree
                 If guids.Count = 0 Then
                     MessageBox.Show("Sie besitzen keine Berechtigung für diese Aktion.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Else
-                    RaiseEvent EditItems(guids, clsEnums.eEditDataModeOrte.Append, "", clsEnums.eEditDataFieldOrte.None, False)
+                    RaiseEvent EditItems(guids, clsEnums.eEditDataModeOrte.Texte, "", Nothing, False)
                 End If
 
             Case 200044
@@ -1521,7 +1521,7 @@ Partial Public Class Gebiete_Tree
                         Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
 
                         Case Else
-                            If Me.IsItemGranted(ID_Ort_t, False) Then
+                            If CanEdit(ID_Ort_t, False) Then
                                 Select Case BaseClasses.clsGlobalFunctions.NZ(record.Item("ID_Verwendung"), "")
                                     Case -1
                                         guidsD.Add(ID_Ort_t)
@@ -1561,7 +1561,7 @@ Partial Public Class Gebiete_Tree
                         Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
 
                         Case Else
-                            If Me.IsItemGranted(ID_Ort_t, False) Then
+                            If CanEdit(ID_Ort_t, False) Then
                                 Select Case BaseClasses.clsGlobalFunctions.NZ(record.Item("ID_Verwendung"), "")
                                     Case -3
                                         guidsD.Add(ID_Ort_t)
@@ -1599,7 +1599,7 @@ Partial Public Class Gebiete_Tree
                         Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
 
                         Case Else
-                            If Me.IsItemGranted(ID_Ort_t, False) Then guids.Add(ID_Ort_t)
+                            If CanEdit(ID_Ort_t, False) Then guids.Add(ID_Ort_t)
 
                     End Select
 
@@ -1895,7 +1895,7 @@ Partial Public Class Gebiete_Tree
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
 
                     Case Else
-                        If Me.IsItemGranted(guid, True) Then
+                        If CanEdit(guid, True) Then
 
                             ' The place is loaded fresh from the database so the dialog is
                             ' prefilled with the stored name, not the grid text.
@@ -1935,7 +1935,7 @@ Partial Public Class Gebiete_Tree
                     Case Else
                         ' The new parent is derived from the geometry, and only for a single
                         ' permitted record.
-                        If Me.IsItemGranted(guid, True) Then SetNewParentFromSpatial(guid)
+                        If CanEdit(guid, True) Then SetNewParentFromSpatial(guid)
 
                 End Select
 
@@ -1974,7 +1974,7 @@ Partial Public Class Gebiete_Tree
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
 
                     Case Else
-                        If Me.IsItemGranted(guid, True) Then
+                        If CanEdit(guid, True) Then
                             RaiseEvent SetNewGeometrieByShape(guid)
                         End If
 
@@ -1989,7 +1989,7 @@ Partial Public Class Gebiete_Tree
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
 
                     Case Else
-                        If Me.IsItemGranted(guid, True) Then
+                        If CanEdit(guid, True) Then
                             RaiseEvent SetNewGeometrieByGPX(guid)
                         End If
 
@@ -2004,7 +2004,7 @@ Partial Public Class Gebiete_Tree
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
 
                     Case Else
-                        If Me.IsItemGranted(guid, True) Then
+                        If CanEdit(guid, True) Then
                             RaiseEvent SetNewGeometrieByKML(guid)
                         End If
 
@@ -2019,7 +2019,7 @@ Partial Public Class Gebiete_Tree
                     Case "{3BA755D0-0754-4F89-8458-2D0D1FB8636C}", "{AC9626CF-C1EC-4DCF-9079-E52DE88A76CF}", "{8B18A1A9-AF40-4F97-AE09-693989E9B3C1}", "{83F70756-78E4-478B-BCB7-15B37E126527}", "{279CA18A-72CD-42F2-9169-01E9916811BB}", "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}"
 
                     Case Else
-                        If Me.IsItemGranted(guid, True) Then
+                        If CanEdit(guid, True) Then
                             RaiseEvent SetNewGeometrieByDigitalisieren(guid)
                         End If
 
@@ -2037,7 +2037,7 @@ Partial Public Class Gebiete_Tree
                 Dim l_boolean As Boolean = _App.UserRights.AllowLockItems
 
                 Dim l_user As clsUser = _App.User
-                Dim lErr As clsEnums.eUserRights = clsEnums.eUserRights.AllowLockItems
+                Dim lErr As clsEnums.eUserRights = clsEnums.eUserRights.eEditLockStatus
                 Dim Err_Message As String = ""
                 Dim Err_Therapy As String = ""
 
@@ -2080,7 +2080,7 @@ Partial Public Class Gebiete_Tree
                 Dim l_boolean As Boolean = _App.UserRights.AllowLockItems
 
                 Dim l_user As clsUser = _App.User
-                Dim lErr As clsEnums.eUserRights = clsEnums.eUserRights.AllowLockItems
+                Dim lErr As clsEnums.eUserRights = clsEnums.eUserRights.eEditLockStatus
                 Dim Err_Message As String = ""
                 Dim Err_Therapy As String = ""
 
@@ -2116,7 +2116,7 @@ Partial Public Class Gebiete_Tree
                 Dim l_boolean As Boolean = _App.UserRights.ID_Owner > 0
 
                 Dim l_user As clsUser = _App.User
-                Dim lErr As clsEnums.eUserRights = clsEnums.eUserRights.AllowSetOffiziellStatus
+                Dim lErr As clsEnums.eUserRights = clsEnums.eUserRights.eEditOffiziellStatus
                 Dim Err_Message As String = ""
                 Dim Err_Therapy As String = ""
 
@@ -2149,7 +2149,7 @@ Partial Public Class Gebiete_Tree
                 Dim l_boolean As Boolean = _App.UserRights.ID_Owner > 0
 
                 Dim l_user As clsUser = _App.User
-                Dim lErr As clsEnums.eUserRights = clsEnums.eUserRights.AllowSetOffiziellStatus
+                Dim lErr As clsEnums.eUserRights = clsEnums.eUserRights.eEditOffiziellStatus
                 Dim Err_Message As String = ""
                 Dim Err_Therapy As String = ""
 

@@ -128,7 +128,7 @@ Partial Public Class Gebiete_Tree
                 .Add_GUID(FormatGUID_Std(GUID_Ort))
             Next
 
-            .FieldListType = clsShapeFieldList.eFieldListType.FORMLAND_ANALYSIS
+            .FieldListType = clsShapeFieldList.eFieldListType.Orte
             .IsInsertOrtsDetails = True
             .IsInsertShapeData = True
 

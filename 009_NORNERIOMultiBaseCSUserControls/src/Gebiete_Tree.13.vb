@@ -55,7 +55,7 @@ Partial Public Class Gebiete_Tree
     ' Kammer, Archäologische Stätte, Straße, Provinz, Region, Diözese, Region Händel, Mission, Fraktion ==> nicht räumliche Einheiten
     Public Sub CheckRaemlicheEinheiten(GUID_Ort As String)
 
-        Dim oFrm As frmInput
+        Dim oFrm As NORNERIO.Standard.Controls.DevEx.frmInput
         Dim iTyp As Integer = 0
         Dim oGUIDs_Parent As Dictionary(Of String, String) = New Dictionary(Of String, String)
         Dim oGUIDs_none As List(Of String) = Nothing
@@ -71,17 +71,17 @@ Partial Public Class Gebiete_Tree
             Me.Cursor = Cursors.WaitCursor
 
             'Abfrage des Typs
-            oFrm = New frmInput
+            oFrm = New NORNERIO.Standard.Controls.DevEx.frmInput
             With oFrm
                 .Text = _App.Version.AppTitle
                 .HeaderText = "Typ auswählen"
                 .IsHeaderVisible = True
-                .Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
+                .InputType = NORNERIO.Standard.Controls.DevEx.frmInput.eInputType.Textbox
 
                 'Auswahlliste
                 .ClearItems()
                 For Each EnumVal As Integer In [Enum].GetValues(GetType(clsEnums.eRegionTyp))
-                    .AddItem(EnumVal, clsEnums.GetEnumDescription(EnumVal))
+                    .AddItem(EnumVal, clsEnums.GetEnumDescription(CType(EnumVal, clsEnums.eRegionTyp)))
                 Next
                 ' This value is the preselected entry of the type list.
                 .Value = 5
@@ -436,7 +436,7 @@ Partial Public Class Gebiete_Tree
                 om_Ort_DB = New clsOrt(_App, sGUID_Ort_DB, False)
 
                 'Prüfung auf Berechtigung des Ortes
-                If Not _App.Ortsberechtigung(sGUID_Ort_DB).Flag_Edit Then
+                If Not om_Ort_DB.CanEdit("") Then
                     v_Result = Nothing
                     v_Result.GUID_Ort = BaseClasses.clsGlobalFunctions.FormatGUID_Std(sGUID_Ort_DB)
                     v_Result.GUID_Parent = ""
@@ -490,7 +490,7 @@ Partial Public Class Gebiete_Tree
                     ' (WGS 84). ClearGeometrys above removes the geometry of the previous place
                     ' first.
                     .AddGeometry(om_Ort_DB.Geometry, 4326, 0.0)
-                    .SearchModeFilterAll = clsSpatialQuery_Orte.eSearchMode.Contains
+                    .SearchModeFilterAll = clsSpatialQuery_Orte.eSearchMode.ContainsComplete
                     .InsertToFilterTable = False
                     .WhereClause = sbFilter.ToString
                     ' The outer progress form already reports progress, so the spatial query shows
@@ -569,7 +569,7 @@ Partial Public Class Gebiete_Tree
                             ' skipped, and the place ends up with the "räumliche Filterung ergab
                             ' keine Treffer" status. With Parents = 3 the folder is read from
                             ' index 1.
-                            sParentFolderGUID = om_Ort_DB.get_ParentData(om_Ort_DB.Parents - 2).GUID_Ort
+                            sParentFolderGUID = om_Ort_DB.ParentData(om_Ort_DB.Parents - 2).GUID_Ort
                             If Not BaseClasses.clsGlobalFunctions.GUID_Equal(om_Ort_SPT.GUID_Parent, sParentFolderGUID) Then Continue For
                         Case frmSearchSpatialParent.eModusPfad.SameFolderOrChild
                             'Alle Orte der Gruppe und deren Childs werden als Parent-Ports erlaubt
@@ -579,7 +579,7 @@ Partial Public Class Gebiete_Tree
                                 bFlag_MatchFound = False
                                 'Eines der Parents des räumlichen Orts muss der Folder von SuchOrt sein
                                 For Z = 0 To om_Ort_SPT.Parents - 1
-                                    If BaseClasses.clsGlobalFunctions.GUID_Equal(om_Ort_SPT.get_ParentData(Z).GUID_Ort, om_Ort_DB.GUID_Parent) Then
+                                    If BaseClasses.clsGlobalFunctions.GUID_Equal(om_Ort_SPT.ParentData(Z).GUID_Ort, om_Ort_DB.GUID_Parent) Then
                                         bFlag_MatchFound = True
                                         Exit For
                                     End If
@@ -593,7 +593,7 @@ Partial Public Class Gebiete_Tree
                             'Parent des Ortes darf nicht -1 betragen
                             'Dann muss der parentFolder der Quelle der GUID des Parents des Ortes entsprechen
                             If om_Ort_DB.Parents - 2 < 0 Then Continue For
-                            sParentFolderGUID = om_Ort_DB.get_ParentData(om_Ort_DB.Parents - 2).GUID_Ort
+                            sParentFolderGUID = om_Ort_DB.ParentData(om_Ort_DB.Parents - 2).GUID_Ort
                             ' This is the same rule as SameFolderOrChild, but one level higher.
                             ' The candidate passes if it sits in the folder above the source
                             ' place's folder or anywhere below it.
@@ -603,7 +603,7 @@ Partial Public Class Gebiete_Tree
 
                                 'Eines der Parents des räumlichen Orts muss der Folder von SuchOrt sein
                                 For Z = 0 To om_Ort_SPT.Parents - 1
-                                    If BaseClasses.clsGlobalFunctions.GUID_Equal(om_Ort_SPT.get_ParentData(Z).GUID_Ort, sParentFolderGUID) Then
+                                    If BaseClasses.clsGlobalFunctions.GUID_Equal(om_Ort_SPT.ParentData(Z).GUID_Ort, sParentFolderGUID) Then
                                         bFlag_MatchFound = True
                                         Exit For
                                     End If

@@ -39,7 +39,7 @@ Partial Public Class Gebiete_Tree
         Dim frmSearch As frmListSearch = Nothing
         Dim newParent As String = ""
 
-        If Not Me.CanRead(GUID_Ort, True) Then Return
+        If Not CanEdit(GUID_Ort, True) Then Return
 
         objOrt_Checked = New clsOrt(_App, GUID_Ort, False)
         If objOrt_Checked.Geometry Is Nothing Then Return
@@ -137,7 +137,7 @@ Partial Public Class Gebiete_Tree
         Dim frm As frmInputExt
         Dim objOrt As clsOrt
 
-        If Not Me.CanRead(GUID_Ort, True) Then Return
+        If Not CanEdit(GUID_Ort, True) Then Return
 
 
         frm = New frmInputExt(Application.Version.AppTitle, "WKT-Geometrie einfügen", "")
@@ -178,7 +178,7 @@ Partial Public Class Gebiete_Tree
 
         Dim objOrt As clsOrt
 
-        If Not Me.CanRead(GUID_Ort, True) Then Return
+        If Not CanEdit(GUID_Ort, True) Then Return
 
         objOrt = New clsOrt(_App, GUID_Ort, False)
         With objOrt
@@ -244,7 +244,7 @@ Partial Public Class Gebiete_Tree
 
         Next
 
-        RaiseEvent EditItems(EditOrte, eEditDataModeOrte.edm_EditAll, "", eEditDataFieldOrte.edf_Ortsbezeichnung, False)
+        RaiseEvent EditItems(EditOrte, eEditDataModeOrte.Daten, "", Nothing, False)
 
         Me.Cursor = Cursors.Default
 
@@ -376,7 +376,7 @@ Partial Public Class Gebiete_Tree
 
         strGUID = BaseClasses.clsGlobalFunctions.FormatGUID_Std(dtaOrtsdaten.GUID_Ort)
 
-        If Not Me.CanRead(strGUID, False) Then Return
+        If Not CanEdit(strGUID, False) Then Return
 
 
         Select Case strGUID
@@ -443,7 +443,7 @@ Partial Public Class Gebiete_Tree
                 ' are dropped.
                 For k = colGUID_Ort.Count To 1 Step -1
 
-                    If Not Me.CanRead(colGUID_Ort.Item(k), False) Then
+                    If Not CanEdit(colGUID_Ort.Item(k), False) Then
                         colGUID_Ort.Remove(k)
                     End If
 

@@ -141,7 +141,7 @@ Partial Public Class Gebiete_Tree
                         ' shifts later items down. Going forward would skip the entry after each
                         ' removed one.
                         For Pos = str_GUIDs_ORTE.Count To 1 Step -1
-                            If Me(CStr(str_GUIDs_ORTE(Pos)), False) = False Then
+                            If CanEdit(CStr(str_GUIDs_ORTE(Pos)), False) = False Then
                                 str_GUIDs_ORTE.Remove(Pos)
                             End If
                         Next
@@ -280,7 +280,7 @@ Partial Public Class Gebiete_Tree
 
         Tag = CType(tn.Tag, Tag_Ortsdaten)
         If Tag.GUID_Ort.Trim <> "" Then
-            If Me(Tag.GUID_Ort.Trim, False) Then Items.Add(Tag.GUID_Ort.Trim)
+            If CanEdit(Tag.GUID_Ort.Trim, False) Then Items.Add(Tag.GUID_Ort.Trim)
         End If
 
         ' A node without a place GUID, or one rejected by the default indexer, starts no drag.

@@ -110,7 +110,7 @@ Partial Public Class Gebiete_Tree
         _ContextMenu_List.Items(cCMenu_List_ShowInGMapMapWithChilds.ToString).Enabled = GridGroupingControl.Table.SelectedRecords.Count > 0
 
         ' This entry depends only on AllowNewOrt, not on the selection.
-        _ContextMenu_List.Items(cCMenu_List_NewOrt.ToString).Enabled = AllowNewOrt("", False)
+        _ContextMenu_List.Items(cCMenu_List_NewOrt.ToString).Enabled = CanEdit("", False)
 
         Dim o As ToolStripMenuItem
 
@@ -128,7 +128,7 @@ Partial Public Class Gebiete_Tree
             ' The two search entries are shown only for SQLite and Postgres databases. Enabled is
             ' still set separately, so the selection rule applies once they are visible.
             Select Case Application.Database.DBMS
-                Case eDBMS.eSQLite, eDBMS.Postgres
+                Case eDBMS.eSQLite, eDBMS.ePostGreSQL
                     o.DropDownItems(cCMenu_List_SearchIdenticalOrte.ToString).Visible = True
                 Case Else
                     o.DropDownItems(cCMenu_List_SearchIdenticalOrte.ToString).Visible = False
@@ -136,7 +136,7 @@ Partial Public Class Gebiete_Tree
             o.DropDownItems(cCMenu_List_SearchIdenticalOrte.ToString).Enabled = GridGroupingControl.Table.SelectedRecords.Count > 0
 
             Select Case Application.Database.DBMS
-                Case eDBMS.eSQLite, eDBMS.Postgres
+                Case eDBMS.eSQLite, eDBMS.ePostGreSQL
                     o.DropDownItems(cCMenu_List_SearchNearOrte.ToString).Visible = True
                 Case Else
                     o.DropDownItems(cCMenu_List_SearchNearOrte.ToString).Visible = False
@@ -318,7 +318,7 @@ Partial Public Class Gebiete_Tree
                 ' change-protection module right, and then only if the option is also on. And
                 ' evaluates both operands, so HasRights is called even when AllowLockItems is
                 ' False.
-                If _App.UserRights.AllowLockItems And _App.User.HasRights(eUserRights.Modul_Aenderungsschutz, "", "", "") Then
+                If _App.UserRights.AllowLockItems And _App.User.HasRights(eUserRights.eEditLockStatus, "", "", "") Then
                     _ContextMenu_List.Items(cCMenu_List_SubMenu_Aenderungsschutz.ToString).Visible = Application.Optionen.ContextMenuItems.OrteTree_IsAenderungsschutz
 
                     ' Sub-items are shown only when access is granted. Otherwise hiding the parent
@@ -334,7 +334,7 @@ Partial Public Class Gebiete_Tree
 
                 ' The official-element menu requires an owner ID above 0, so 0 or a negative ID
                 ' hides it. It also requires the official-layers module right and the option.
-                If _App.UserRights.ID_Owner > 0 And _App.User.HasRights(eUserRights.Modul_Offizielle_Layer, "", "", "") Then
+                If _App.UserRights.ID_Owner > 0 And _App.User.HasRights(eUserRights.eEditOffiziellStatus, "", "", "") Then
                     _ContextMenu_List.Items(cCMenu_List_Offiziell.ToString).Visible = Application.Optionen.ContextMenuItems.OrteTree_IsOffizellesElement
 
                     o = CType(_ContextMenu_List.Items(cCMenu_List_Offiziell.ToString), ToolStripMenuItem)
@@ -354,7 +354,7 @@ Partial Public Class Gebiete_Tree
         ' Only Admin and SAdmin users get the hide and show entries. All other groups have both
         ' the submenu and its entries hidden.
         Select Case _App.User.UserGroup
-            Case eUserGroup.Admin, eUserGroup.SAdmin
+            Case eUserGroup.Admin_3, eUserGroup.DatenbankAdmin_4
                 _ContextMenu_List.Items(cCMenu_List_SubMenu_Ausblenden.ToString).Visible = True
                 o = CType(_ContextMenu_List.Items(cCMenu_List_SubMenu_Ausblenden.ToString), ToolStripMenuItem)
                 If o IsNot Nothing Then

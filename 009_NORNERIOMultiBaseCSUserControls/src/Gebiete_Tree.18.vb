@@ -209,7 +209,7 @@ Partial Public Class Gebiete_Tree
     ' group has it hidden again on each opening.
     Select Case _App.User.UserGroup
 
-      Case clsEnums.eUserGroup.Ortsbearbeiter, clsEnums.eUserGroup.OrtsbearbeiterLight
+      Case clsEnums.eUserGroup.Erfasser_2
 
         _ContextMenu_Tree.Items(cCMenu_Tree_SubMenu_Ausblenden.ToString()).Visible = True
 

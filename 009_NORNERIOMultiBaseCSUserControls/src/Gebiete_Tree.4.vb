@@ -14,7 +14,7 @@ Partial Public Class Gebiete_Tree
     Private _BarSelectionInProgress As Boolean = False
     Private WithEvents _ContextMenu_Tree As ContextMenuStrip = New ContextMenuStrip
     Private WithEvents _ContextMenu_List As ContextMenuStrip = New ContextMenuStrip
-    Private _EscapeEvents As Boolean = False
+    Private _EscapeEvents As Boolean = True ' events raised while the designer code runs are escaped too (Sub New keeps it True until TreeView_Init)
     Private _IsListShowFoldersTopCache As Boolean = False
     Private _IsListShowFoldersTopLoaded As Boolean = False
 

@@ -75,7 +75,7 @@ Partial Public Class Gebiete_Tree
         ' The cast exposes ColWidthsChanged, which is declared on GridModel. Each call adds
         ' another handler and builds a new image list, so this method is meant to run once per
         ' control.
-        AddHandler CType(GridGroupingControl.TableModel, Syncfusion.Windows.Forms.Grid.GridModel).ColWidthsChanged, AddressOf TableModel_ColumnWidthsChanged
+        AddHandler GridGroupingControl.TableModel.ColWidthsChanged, AddressOf TableModel_ColumnWidthsChanged
 
 
         _ImageListOrte = New ImageList

@@ -396,8 +396,8 @@ Partial Public Class Gebiete_Tree
         Me.Cursor = Cursors.WaitCursor
 
         For Each thisItem As String In sGUIDs_Ort
-            ' Only entries for which Me(...) returns True are processed.
-            If Me(FormatGUID_Std(thisItem)) Then
+            ' Only entries for which CanEdit returns True are processed.
+            If CanEdit(FormatGUID_Std(thisItem)) Then
                 oOrt = New clsOrt(_App, FormatGUID_Std(thisItem), False)
                 ' Nur, wenn das Gebiet noch nicht als Gruppe markiert ist, neuladen etc.
                 If Not (oOrt.Flag_Group) Then
@@ -438,7 +438,7 @@ Partial Public Class Gebiete_Tree
             If (thisItem.Trim = "") Then Continue For
             oOrt = New clsOrt(_App, FormatGUID_Std(thisItem), False)
             ' Point geometries are kept. Only other geometry types are deleted and stored.
-            If (oOrt.Geometrietyp = eGeometryTyp.Point) Then Continue For
+            If (oOrt.Geometrietyp = clsEnums.eMapServiceLayerGeometrieType.Punkt) Then Continue For
             oOrt.DeleteGeometry(False)
             oOrt.Store()
             bUpdated = True

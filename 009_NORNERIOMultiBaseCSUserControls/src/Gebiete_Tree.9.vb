@@ -17,13 +17,13 @@ Partial Public Class Gebiete_Tree
 
     Private Sub SetGridOptions()
         With GridGroupingControl
-            CType(.TableModel, GridModel).TableStyle.TextColor = Color.Black
-            CType(.TableModel, GridModel).Options.ShowCurrentCellBorderBehavior = GridShowCurrentCellBorder.HideAlways
-            CType(.TableModel, GridModel).ReadOnly = True
-            CType(.TableModel, GridModel).Options.SelectCellsMouseButtonsMask = Windows.Forms.MouseButtons.None
+            .TableModel.TableStyle.TextColor = Color.Black
+            .TableModel.Options.ShowCurrentCellBorderBehavior = GridShowCurrentCellBorder.HideAlways
+            .TableModel.ReadOnly = True
+            .TableModel.Options.SelectCellsMouseButtonsMask = Windows.Forms.MouseButtons.None
             ' The grid is read-only and never activates a current cell, so a click selects a row
             ' without starting an edit.
-            CType(.TableModel, GridModel).Options.ActivateCurrentCellBehavior = GridCellActivateAction.None
+            .TableModel.Options.ActivateCurrentCellBehavior = GridCellActivateAction.None
             .TableControl.CellToolTip.UseAnimation = True
             .TableControl.EnableIntelliMouse = True
             .TableControl.HScrollBehavior = GridScrollbarMode.Disabled
@@ -155,14 +155,14 @@ Partial Public Class Gebiete_Tree
         ' so the grid has been bound once before the real source is set.
         If GridGroupingControl.DataSource Is Nothing Then
             _App.NetObjects.ComboBoxDatasets.GUID_Parent = System.Guid.Empty.ToString
-            GridGroupingControl.DataSource = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Gebiete, True, 0, clsEnums.eAddInType.Unbekannt, "", "")
+            GridGroupingControl.DataSource = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Gebiete_ListView, True, 0, clsEnums.eAddInType.Unbekannt, "", "")
             GridGroupingControl.DataSource = Nothing
         End If
 
         '---ComboDataset
         _App.NetObjects.ComboBoxDatasets.GUID_Parent = sGUID_Ort
         _App.NetObjects.ComboBoxDatasets.IncludeDisabled = _App.Optionen.ViewSettings.IsDisplayDisabledOrte_TreeList
-        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Gebiete)
+        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Gebiete_ListView)
 
         '---DataSource Filter
         If _DataTable_List IsNot Nothing Then
@@ -172,7 +172,7 @@ Partial Public Class Gebiete_Tree
             _DataTable_List = Nothing
         End If
 
-        _DataTable_List = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Gebiete, True, 0, clsEnums.eAddInType.Unbekannt, "", "")
+        _DataTable_List = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Gebiete_ListView, True, 0, clsEnums.eAddInType.Unbekannt, "", "")
 
         _App.Database.InUse = False
 
@@ -288,7 +288,7 @@ ExitSub:
             For Each sGUID_Ort As String In GUIDs
                 ' Only entries passing this check are counted. With none, the method returns
                 ' before the type dialog is shown.
-                If Me(sGUID_Ort, False) Then iCount += 1
+                If CanEdit(sGUID_Ort, False) Then iCount += 1
             Next
             If iCount = 0 Then Exit Sub
 
@@ -339,7 +339,7 @@ ExitSub:
                 End If
 
                 For Each sGUID_Ort As String In GUIDs
-                    If Me(BaseClasses.clsGlobalFunctions.FormatGUID_Std(sGUID_Ort), False) Then
+                    If CanEdit(BaseClasses.clsGlobalFunctions.FormatGUID_Std(sGUID_Ort), False) Then
                         Ort = New clsOrt(_App, BaseClasses.clsGlobalFunctions.FormatGUID_Std(sGUID_Ort), False)
                         ' SelectedValues is zero-based, so item i - 1 is read. Non-numeric values
                         ' are ignored.
@@ -377,7 +377,7 @@ Exitfunc:
             For Each sGUID_Ort As String In sGUIDs_Ort
                 ' Entries for which this check is False are skipped and do not change the return
                 ' value.
-                If Me(BaseClasses.clsGlobalFunctions.FormatGUID_Std(sGUID_Ort), False) Then
+                If CanEdit(BaseClasses.clsGlobalFunctions.FormatGUID_Std(sGUID_Ort), False) Then
                     Ort = New clsOrt(_App, BaseClasses.clsGlobalFunctions.FormatGUID_Std(sGUID_Ort), False)
                     Ort.ID_Verwendung = NewVerwendung
                     ' The list and tree rows are updated only after a successful Store. A failed

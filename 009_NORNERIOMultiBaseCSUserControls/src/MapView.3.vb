@@ -200,9 +200,9 @@ Partial Public Class MapView
         Dim oColor As Color
 
         Select Case MapViewer.OverlayGeometryType(LayerKey)
-            Case eGeometrieTypes.Tile
+            Case eGeometrieTypes.None
                 Return _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.MapLayer)
-            Case eGeometrieTypes.Point
+            Case eGeometrieTypes.Points
                 oImage = MapViewer.Overlay(LayerKey).Image
                 If oImage Is Nothing Then oImage = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.PDFInhaltstext)
                 ' Layer icons are 16x16. The point symbol is scaled to 12x12 at offset 3,2.
@@ -214,7 +214,7 @@ Partial Public Class MapView
 
                 If Not oImage Is Nothing Then oImage.Dispose()
                 Return oBitmap
-            Case eGeometrieTypes.Line
+            Case eGeometrieTypes.Lines
                 oBitmap = New Bitmap(16, 16)
                 Using oGraphic As Graphics = Graphics.FromImage(oBitmap)
                     Using oPen As Pen = New Pen(LayerProperties(LayerKey).LineColor, 3)
@@ -226,7 +226,7 @@ Partial Public Class MapView
                 End Using
                 Return oBitmap
 
-            Case eGeometrieTypes.Polygon
+            Case eGeometrieTypes.Polygons
                 oBitmap = New Bitmap(16, 16)
                 ' The fill alpha follows the layer's transparency, so the icon shows how the
                 ' polygon is drawn.
@@ -570,19 +570,19 @@ Partial Public Class MapView
         strToolTip = ""
         ' For a display mode not listed here, the tooltip holds only the ID followed by ": ".
         Select Case _App.Optionen.Options.ArtDisplayModus
-            Case clsEnums.eArtDisplayModus.BirdBase
+            Case clsEnums.eArtDisplayModus.Art_BirdBase
                 strToolTip = _App.NetObjects.ArtData.ArtData(oData.ID_Art).Art_BirdBase
-            Case clsEnums.eArtDisplayModus.Deutsch
+            Case clsEnums.eArtDisplayModus.Art_Deutsch
                 strToolTip = _App.NetObjects.ArtData.ArtData(oData.ID_Art).Art_Deutsch
-            Case clsEnums.eArtDisplayModus.Wissenschaftlich
+            Case clsEnums.eArtDisplayModus.Art_Wissenschaftlich
                 strToolTip = _App.NetObjects.ArtData.ArtData(oData.ID_Art).Art_Wissenschaftlich
-            Case clsEnums.eArtDisplayModus.IDF_German
+            Case clsEnums.eArtDisplayModus.Art_German
                 strToolTip = _App.NetObjects.ArtData.ArtData(oData.ID_Art).Art_German
-            Case clsEnums.eArtDisplayModus.IDF_Subgenus
+            Case clsEnums.eArtDisplayModus.Art_Subgenus
                 strToolTip = _App.NetObjects.ArtData.ArtData(oData.ID_Art).Art_Subgenus
-            Case clsEnums.eArtDisplayModus.IDF_Subgenus_Autor
+            Case clsEnums.eArtDisplayModus.Art_Subgenus_Autor
                 strToolTip = _App.NetObjects.ArtData.ArtData(oData.ID_Art).Art_Subgenus_Autor
-            Case clsEnums.eArtDisplayModus.WissenschaftlichAutor
+            Case clsEnums.eArtDisplayModus.Art_Wissenschaftlich_Autor
                 strToolTip = _App.NetObjects.ArtData.ArtData(oData.ID_Art).Art_Wissenschaftlich_Autor
         End Select
 

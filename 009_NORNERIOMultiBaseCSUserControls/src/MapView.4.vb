@@ -81,25 +81,25 @@ Partial Public Class MapView
                 RaiseEvent ProgressStep()
 
                 Select Case _App.Optionen.Options.ArtDisplayModus
-                    Case clsEnums.eArtDisplayModus.eAD_BirdBase_Nummer
+                    Case clsEnums.eArtDisplayModus.Art_BirdBase
                         ArtName = _App.NetObjects.ArtData.ArtData(oBeobachtungData.ID_Art).Art_BirdBase
 
-                    Case clsEnums.eArtDisplayModus.eAD_Deutsch
+                    Case clsEnums.eArtDisplayModus.Art_Deutsch
                         ArtName = _App.NetObjects.ArtData.ArtData(oBeobachtungData.ID_Art).Art_Deutsch
 
-                    Case clsEnums.eArtDisplayModus.eAD_Wissenschaftlich
+                    Case clsEnums.eArtDisplayModus.Art_Wissenschaftlich
                         ArtName = _App.NetObjects.ArtData.ArtData(oBeobachtungData.ID_Art).Art_Wissenschaftlich
 
-                    Case clsEnums.eArtDisplayModus.eAD_German
+                    Case clsEnums.eArtDisplayModus.Art_German
                         ArtName = _App.NetObjects.ArtData.ArtData(oBeobachtungData.ID_Art).Art_German
 
-                    Case clsEnums.eArtDisplayModus.eAD_Subgenus
+                    Case clsEnums.eArtDisplayModus.Art_Subgenus
                         ArtName = _App.NetObjects.ArtData.ArtData(oBeobachtungData.ID_Art).Art_Subgenus
 
-                    Case clsEnums.eArtDisplayModus.eAD_Subgenus_Autor
+                    Case clsEnums.eArtDisplayModus.Art_Subgenus_Autor
                         ArtName = _App.NetObjects.ArtData.ArtData(oBeobachtungData.ID_Art).Art_Subgenus_Autor
 
-                    Case clsEnums.eArtDisplayModus.eAD_Wissenschaftlich_Autor
+                    Case clsEnums.eArtDisplayModus.Art_Wissenschaftlich_Autor
                         ArtName = _App.NetObjects.ArtData.ArtData(oBeobachtungData.ID_Art).Art_Wissenschaftlich_Autor
 
                 End Select
@@ -182,7 +182,7 @@ Partial Public Class MapView
             MapViewer.Overlay("#WKTItems#").Caption = "WKT-Geometrien"
             MapViewer.Overlay("#WKTItems#").IsHitTestEnabled = False
             MapViewer.Overlay("#WKTItems#").Icon = eIcons16.PinMap16
-            MapViewer.Overlay("#WKTItems#").IconSize = eFundpunkteSize.eSmall
+            MapViewer.Overlay("#WKTItems#").IconSize = eFundpunkteSize.Size_10
             Return RefreshMap(True, False, False)
         End If
 
@@ -756,7 +756,7 @@ Partial Public Class MapView
                 Set_LayerDarstellung(ZielLayerKey, Dateibeschriftung(Bezeichnung, ZielLayerKey, VorlageLayerKey, Dateiname))
                 ' Dateiname is the lower-cased path from the key, so ".gpx" matches any
                 ' spelling of the extension.
-                Quelle_Merken(ZielLayerKey, If(Path.GetExtension(Dateiname) = ".gpx", eKartenQuelle.GPX, eKartenQuelle.kmlkmz), Dateiname, TeilSchluessel, Nothing)
+                Quelle_Merken(ZielLayerKey, If(Path.GetExtension(Dateiname) = ".gpx", eKartenQuelle.GPX, eKartenQuelle.KML), Dateiname, TeilSchluessel, Nothing)
 
             Next
 

@@ -136,12 +136,12 @@ Partial Public Class MapView
       Case Else
         ' ... sonst eine Auswahl anbieten und deren Reaktion umsetzen
         Dim FeatureSet As String
-        Using Eingabe = New frmInput()
+        Using Eingabe = New NORNERIO.Standard.Controls.DevEx.frmInput()
           With Eingabe
             .IsHeaderVisible = True
             .Text = "Geo-Package öffnen"
             .HeaderText = "Layer auswählen"
-            .InputType = frmInput.eInputType.ComboBox
+            .InputType = NORNERIO.Standard.Controls.DevEx.frmInput.eInputType.ComboBox
             .ClearItems()
           End With
           ' Alle möglichen Kandidaten auflisten
@@ -402,7 +402,7 @@ Partial Public Class MapView
     ' Overlay-Eigenschaften festlegen
     MapViewer.Overlay("#CoordSystems#").IsHitTestEnabled = True
     MapViewer.Overlay("#CoordSystems#").Icon = eIcons16.ZielkarteGlobal
-    MapViewer.Overlay("#CoordSystems#").IconSize = eFundpunkteSize.klein
+    MapViewer.Overlay("#CoordSystems#").IconSize = eFundpunkteSize.Size_10
 
     ' Karte aktualisieren
     RefreshMap(True, False, False)
@@ -411,7 +411,7 @@ Partial Public Class MapView
   Public Function Add_Orte(ByVal ItemsKey As String,
                            ByVal LayerCaption As String,
                            Optional ByVal Farbe As Color? = Nothing,
-                           Optional Symbol As eFundpunkte = eFundpunkte.Grenzstein) As Boolean
+                           Optional Symbol As eFundpunkte = eFundpunkte.C_Dark_Grey) As Boolean
     ' Prüfen ob Ortsschlüssel und Verzeichnis Orter
     Dim Ortsschlüssel As List(Of String) = _App.NetObjects.ListOfItems.ListItems(ItemsKey)
     _App.NetObjects.ListOfItems.ClearItems(ItemsKey)
@@ -484,7 +484,7 @@ Partial Public Class MapView
     Select Case oLayer.FeatureType
       Case Geometrieart.Punkt, Geometrieart.MultiPunkt
         oLayer.IconFundpunkt = GetRandomIconColor()
-        oLayer.IconSize = eFundpunkteSize.mittel
+        oLayer.IconSize = eFundpunkteSize.Size_16
       Case Else
         oLayer.LineColor = GetRandomLineColor()
         oLayer.Transparenz = 75
@@ -570,10 +570,10 @@ Partial Public Class MapView
               ' layer is transferred regardless of CancelImport.
               If CancelImport Then Exit For
             End If
-            Dim oObject = data.Element(Counter)
+            Dim oObject = data.Objekte(Counter)
             If oObject Is Nothing Then Continue For
             ' Object names are numbered from 1, so the element at index 0 is named "Objekt 1".
-            Add_Geometry(Schluessel, oObject.Geometrie, intEPSG, oObject.Datenzeile, $"Objekt {Counter + 1}")
+            Add_Geometry(Schluessel, oObject.Geometry, intEPSG, oObject.DataRow, $"Objekt {Counter + 1}")
           Next
         Finally
           ' The Finally closes and disposes the feature set even when adding a geometry throws.
@@ -619,20 +619,20 @@ Partial Public Class MapView
     Dim Farben As New List(Of eFundpunkte)
     Dim zufall = _Zufall
     Farben.Add(cMenu_Show_Beobachtung)
-    Farben.Add(eFundpunkte.holzkreuz)
-    Farben.Add(eFundpunkte.Grenzstein)
-    Farben.Add(eFundpunkte.Grabstein)
-    Farben.Add(eFundpunkte.Allee)
-    Farben.Add(eFundpunkte.Eingang)
-    Farben.Add(eFundpunkte.Durchgang)
-    Farben.Add(eFundpunkte.Fenster)
-    Farben.Add(eFundpunkte.Entwaesserung)
-    Farben.Add(eFundpunkte.Bruecke)
+    Farben.Add(eFundpunkte.J_Black)
+    Farben.Add(eFundpunkte.C_Dark_Grey)
+    Farben.Add(eFundpunkte.D_Light_Grey)
+    Farben.Add(eFundpunkte.E_Dark_Green)
+    Farben.Add(eFundpunkte.A_Dark_Blue)
+    Farben.Add(eFundpunkte.F_Dark_Orange)
+    Farben.Add(eFundpunkte.B_Light_Blue)
+    Farben.Add(eFundpunkte.K_Dark_Violett)
+    Farben.Add(eFundpunkte.G_Dark_Red)
     ' Eingang, Durchgang and Fenster appear twice, so each is picked with probability 2/13 and
     ' the other entries with 1/13.
-    Farben.Add(eFundpunkte.Eingang)
-    Farben.Add(eFundpunkte.Durchgang)
-    Farben.Add(eFundpunkte.Fenster)
+    Farben.Add(eFundpunkte.A_Dark_Blue)
+    Farben.Add(eFundpunkte.F_Dark_Orange)
+    Farben.Add(eFundpunkte.B_Light_Blue)
     ' Randomisierte Farben zurückgeben
     Return Farben.Item(zufall.Next(0, Farben.Count))
 
@@ -722,9 +722,9 @@ Partial Public Class MapView
             RaiseEvent ProgressStep()
             If CancelImport Then Exit For
           End If
-          Dim oObject = Bestand.Element(Counter)
+          Dim oObject = Bestand.Objekte(Counter)
           If oObject Is Nothing Then Continue For
-          Add_Geometry(Schluessel, oObject.Geometrie, EPSG, oObject.Datenzeile, $"Objekt {Counter + 1}")
+          Add_Geometry(Schluessel, oObject.Geometry, EPSG, oObject.DataRow, $"Objekt {Counter + 1}")
         Next
         Bestand.Schliessen()
         Bestand.Dispose()

@@ -82,7 +82,7 @@ Partial Public Class MapView
                     cIDs.Append(FormatGUID(_Layer_GUID_Daten(Layer)(i), _App.Database.OLEDBConnection, ",", True))
                     '' Bei Überlauf oder wenn letztes Element hinzufügen
                     If cIDs.Length > MaxLength OrElse i = _Layer_GUID_Daten(Layer).Count - 1 Then
-                        Beobachtungen.DatasetTyp = clsBeobachtungen.eDatasetTyp.BeobachtungenMitOrt
+                        Beobachtungen.DatasetTyp = clsBeobachtungen.eDatasetTyp.tblDatenWithJoinsAndOrtsdaten
                         Beobachtungen.WhereClause = "GUID_Daten IN (" & cIDs.ToString & ")"
                         cIDs.Clear()
                         Dataset = Beobachtungen.Dataset
@@ -99,19 +99,19 @@ Partial Public Class MapView
                         LadeArtenVorab(hs)
                         For Each dr As DataRow In Dataset.Tables(0).Rows
                             Select Case _App.Optionen.Options.ArtDisplayModus
-                                Case clsEnums.eArtDisplayModus.BirdBase
+                                Case clsEnums.eArtDisplayModus.Art_BirdBase
                                     sArt = _App.NetObjects.ArtData(NZ(dr("ID_Art"), 0)).Art_BirdBase
-                                Case clsEnums.eArtDisplayModus.GermanCommon
+                                Case clsEnums.eArtDisplayModus.Art_Deutsch
                                     sArt = _App.NetObjects.ArtData(NZ(dr("ID_Art"), 0)).Art_Deutsch
-                                Case clsEnums.eArtDisplayModus.Wissenschaftlich
+                                Case clsEnums.eArtDisplayModus.Art_Wissenschaftlich
                                     sArt = _App.NetObjects.ArtData(NZ(dr("ID_Art"), 0)).Art_Wissenschaftlich
-                                Case clsEnums.eArtDisplayModus.English
+                                Case clsEnums.eArtDisplayModus.Art_German
                                     sArt = _App.NetObjects.ArtData(NZ(dr("ID_Art"), 0)).Art_German
-                                Case clsEnums.eArtDisplayModus.Subgenus
+                                Case clsEnums.eArtDisplayModus.Art_Subgenus
                                     sArt = _App.NetObjects.ArtData(NZ(dr("ID_Art"), 0)).Art_Subgenus
-                                Case clsEnums.eArtDisplayModus.Subgenus_Autor
+                                Case clsEnums.eArtDisplayModus.Art_Subgenus_Autor
                                     sArt = _App.NetObjects.ArtData(NZ(dr("ID_Art"), 0)).Art_Subgenus_Autor
-                                Case clsEnums.eArtDisplayModus.Wissenschaftlich_Autor
+                                Case clsEnums.eArtDisplayModus.Art_Wissenschaftlich_Autor
                                     sArt = _App.NetObjects.ArtData(NZ(dr("ID_Art"), 0)).Art_Wissenschaftlich_Autor
                             End Select
                             Add_Beobachtung(Layer,
@@ -178,7 +178,7 @@ Partial Public Class MapView
                     cIDs.Append(FormatGUID(_Layer_GUID_Ort(Layer)(i), _App.Database.OLEDBConnection, ",", True))
                     '' Bei Überlauf oder wenn letztes Element hinzufügen
                     If cIDs.Length > MaxLength OrElse i = _Layer_GUID_Ort(Layer).Count - 1 Then
-                        Orte.DatasetTyp = clsOrte.eDatasetTyp.Voll
+                        Orte.DatasetTyp = clsOrte.eDatasetTyp.tblOrte
                         Orte.WhereClause = "GUID_Ort IN (" & cIDs.ToString & ")"
                         Orte.IncludeGliederung = True
                         cIDs.Clear()
@@ -254,7 +254,7 @@ Partial Public Class MapView
                     End If
                     MapOverlay.IconFundpunkt = GetRandomIconColor()
                 End If
-                MapOverlay.IconSize = eFundpunkteSize.Mittel
+                MapOverlay.IconSize = eFundpunkteSize.Size_16
                 MapOverlay.Transparenz = 75
                 MapOverlay.LineWidth = 2
                 If Not AddedLayers.Contains(LayerKey) Then
@@ -343,7 +343,7 @@ Partial Public Class MapView
                 End If
                 ' IDs are stored with invariant culture, so reading them back does not depend on
                 ' the current locale.
-                Quelle_Merken(LayerKey, eKartenQuelle.GeographicItems, "", "", _Layer_ID_GeographicItem(Layer).ConvertAll(Function(n As Integer) n.ToString(System.Globalization.CultureInfo.InvariantCulture)))
+                Quelle_Merken(LayerKey, eKartenQuelle.GeographischeElemente, "", "", _Layer_ID_GeographicItem(Layer).ConvertAll(Function(n As Integer) n.ToString(System.Globalization.CultureInfo.InvariantCulture)))
                 '     Nur Ebenen nehmen, bei denen GUIDs zugeordnet wurden
             Next
         Finally
@@ -509,9 +509,9 @@ Partial Public Class MapView
 
     Private Sub MapViewer_MouseClicked(Button As MouseButtons, ByRef Cancel As Boolean) Handles MapViewer.MouseClicked
         If Button <> MouseButtons.Right Then Exit Sub
-        ' In Mitteln mode the right click is left to the map, and Cancel stays unset.
+        ' In measuring mode the right click is left to the map, and Cancel stays unset.
         Select Case MapViewer.MapFunction
-            Case MapViewer.eMapFunction.Mitteln
+            Case MapViewer.eMapFunction.Messure
                 Exit Sub
         End Select
         If _ContextMenu IsNot Nothing Then

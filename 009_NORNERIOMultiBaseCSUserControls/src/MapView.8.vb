@@ -215,10 +215,10 @@ Partial Public Class MapView
          MapViewer.SetzeHintergrund(Nothing)
          Return
       End If
-      Dim Provider = _App.NetObjects.GetWMTSProvider().Finde(Kennung)
+      Dim Provider = _App.NetObjects.GetWMTSProvider().GetMapProvider(Kennung)
       ' An unknown or excluded map leaves the current background in place and only records a
       ' shortcoming.
-      If Provider Is Nothing OrElse _App.ExcludeMaps.Contains(Standard.Components.clsGlobalFunctions.FormatGUID_Std(Kennung)) Then
+      If Provider Is Nothing OrElse _App.ExcludeGMapMaps.Contains(Standard.Components.clsGlobalFunctions.FormatGUID_Std(Kennung)) Then
          Maengel.Add("Der Kartenhintergrund des Projekts steht hier nicht zur Verfügung; es bleibt beim bisherigen.")
          Return
       End If
@@ -261,7 +261,7 @@ Partial Public Class MapView
             Return Zielschluessel
          Case eKartenQuelle.Shape, eKartenQuelle.GeoPackage, eKartenQuelle.GPX, eKartenQuelle.KML
             ' File layers load only in editions above EasyDig.
-            If Not (_App.Version.AppType > Standard.Components.clsVersion.eAppType.EasyDig) Then
+            If Not (_App.Version.AppType > BaseClasses.clsEnums.eAppType.Home) Then
                Maengel.Add($"{Projekt_Zitat(oEbene)} stammt aus einer Datei; Dateien lassen sich in dieser Ausgabe nicht laden.")
                Return ""
             End If

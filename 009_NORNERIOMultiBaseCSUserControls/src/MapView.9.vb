@@ -127,7 +127,7 @@ Partial Public Class MapView
                 Datenlayerliste_Speichern()
             Else
                 'Eingespeicherte 'Favoriten' in die Liste einfügen …
-                For Each Key As String In sListe.Split(ControlChars.Tab, StringSplitOptions.RemoveEmptyEntries)
+                For Each Key As String In sListe.Split(New Char() {ControlChars.Tab}, StringSplitOptions.RemoveEmptyEntries)
                     If Key.Trim <> "" Then _Datenlayerliste.Add(Key.Trim)
                 Next
             End If
@@ -206,7 +206,7 @@ Partial Public Class MapView
         Select Case oDienst.Bundesland
             ' Nationwide, upland and sea services get no suffix. All others get the state name in
             ' brackets, e.g. "Titel (Name)".
-            Case eBundeslaender.BRD, eBundeslaender.Mittelgebirge, eBundeslaender.Meer
+            Case eBundeslaender.Deutschland, eBundeslaender.Other_Region, eBundeslaender.AWZone
                 Return sRück
             Case Else
                 Return sRück & " (" & BaseClasses.clsGlobalFunctions.GetBundeslandName(oDienst.Bundesland) & ")"

@@ -143,7 +143,7 @@ Partial Public Class MapView
         Me.MapViewer.IsShowRaster = False
         Me.MapViewer.IsShowToolTips = False
         Me.MapViewer.Location = New System.Drawing.Point(0, 0)
-        Me.MapViewer.MapFunction = NORNERIO.Standard.GIS.MapViewer.eMapFunction.Bildschirminhalt_zeigen
+        Me.MapViewer.MapFunction = NORNERIO.Standard.GIS.MapViewer.eMapFunction.Pan
         Me.MapViewer.Name = "MapViewer"
         Me.MapViewer.Size = New System.Drawing.Size(543, 480)
         Me.MapViewer.StatusBarVisible = True

@@ -33,7 +33,7 @@ Partial Class Punkt_Info
         '
         CType(Me.PropertyGridEx, System.Windows.Forms.PropertyGrid).CategoryForeColor = System.Drawing.SystemColors.InactiveCaptionText
         CType(Me.PropertyGridEx, System.Windows.Forms.PropertyGrid).CommandsForeColor = System.Drawing.Color.Black
-        CType(Me.PropertyGridEx, System.Windows.Forms.PropertyGrid).DisabledItemForeColor = System.Drawing.Color.Black
+        Me.PropertyGridEx.DisabledItemForeColor = System.Drawing.Color.Black
         Me.PropertyGridEx.DocCommentDescription.AutoEllipsis = True
         Me.PropertyGridEx.DocCommentDescription.Cursor = System.Windows.Forms.Cursors.Default
         Me.PropertyGridEx.DocCommentDescription.Location = New System.Drawing.Point(3, 18)
@@ -53,8 +53,8 @@ Partial Class Punkt_Info
         CType(Me.PropertyGridEx, System.Windows.Forms.PropertyGrid).LineColor = System.Drawing.SystemColors.ControlLight
         Me.PropertyGridEx.Location = New System.Drawing.Point(0, 22)
         Me.PropertyGridEx.Name = "PropertyGridEx"
-        CType(Me.PropertyGridEx, System.Windows.Forms.PropertyGrid).SelectedItemWithFocusBackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(221, Byte), Integer), CType(CType(252, Byte), Integer))
-        CType(Me.PropertyGridEx, System.Windows.Forms.PropertyGrid).SelectedItemWithFocusForeColor = System.Drawing.Color.Black
+        Me.PropertyGridEx.SelectedItemWithFocusBackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(221, Byte), Integer), CType(CType(252, Byte), Integer))
+        Me.PropertyGridEx.SelectedItemWithFocusForeColor = System.Drawing.Color.Black
         Me.PropertyGridEx.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(221, Byte), Integer), CType(CType(252, Byte), Integer))
         Me.PropertyGridEx.SelectionTextColor = System.Drawing.Color.Black
         Me.PropertyGridEx.Size = New System.Drawing.Size(439, 619)

@@ -93,7 +93,7 @@ Partial Public Class Regionen_Tree
     ''' Detaches the grid before clearing the nodes. Clear does the same two steps in the reverse
     ''' order, and neither one touches the context menus.
     ''' </summary>
-    Public Sub Dispose()
+    Public Overloads Sub Dispose()
         GridGroupingControl.DataSource = Nothing
         trvGebiete.Nodes.Clear()
     End Sub

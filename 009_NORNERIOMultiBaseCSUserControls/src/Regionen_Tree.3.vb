@@ -129,7 +129,7 @@ Partial Public Class Regionen_Tree
         Dim nodParent As TreeNode
 
         For Each sGUID As String In sGUIDs_Region
-            If Me(FormatGUID_Std(sGUID), False) Then
+            If CanEdit(FormatGUID_Std(sGUID), False) Then
                 oRegion = New clsRegion(Me._App, FormatGUID_Std(sGUID))
                 If Not oRegion.Flag_Group Then
                     oRegion.Flag_Group = True

@@ -13,12 +13,12 @@ Partial Public Class Regionen_Tree
     ''' </summary>
     Private Sub SetGridGroupingOptions()
         With GridGroupingControl
-            CType(.TableModel, Syncfusion.Windows.Forms.Grid.GridModel).TableStyle.Font.Facename = "Arial"
-            CType(.TableModel, Syncfusion.Windows.Forms.Grid.GridModel).TableStyle.TextColor = Color.Black
-            CType(.TableModel, Syncfusion.Windows.Forms.Grid.GridModel).Options.ShowCurrentCellBorderBehavior = Syncfusion.Windows.Forms.Grid.GridShowCurrentCellBorder.AlwaysVisible
-            CType(.TableModel, Syncfusion.Windows.Forms.Grid.GridModel).ReadOnly = True
-            CType(.TableModel, Syncfusion.Windows.Forms.Grid.GridModel).Options.SelectCellsMouseButtonsMask = System.Windows.Forms.MouseButtons.Left
-            CType(.TableModel, Syncfusion.Windows.Forms.Grid.GridModel).Options.ActivateCurrentCellBehavior = Syncfusion.Windows.Forms.Grid.GridCellActivateAction.None
+            .TableModel.TableStyle.Font.Facename = "Arial"
+            .TableModel.TableStyle.TextColor = Color.Black
+            .TableModel.Options.ShowCurrentCellBorderBehavior = Syncfusion.Windows.Forms.Grid.GridShowCurrentCellBorder.AlwaysVisible
+            .TableModel.ReadOnly = True
+            .TableModel.Options.SelectCellsMouseButtonsMask = System.Windows.Forms.MouseButtons.Left
+            .TableModel.Options.ActivateCurrentCellBehavior = Syncfusion.Windows.Forms.Grid.GridCellActivateAction.None
 
             .TableControl.CellToolTip.UseAnimation = True
             .TableControl.EnableIntelliMouse = True
@@ -32,7 +32,7 @@ Partial Public Class Regionen_Tree
             .TableOptions.ShowRecordPreviewRow = False
             .TableOptions.ListBoxSelectionMode = SelectionMode.MultiExtended
             .TableOptions.AllowSelection = Syncfusion.Windows.Forms.Grid.GridSelectionFlags.None
-            .TableOptions.ListBoxSelectionCurrentCellOptions = GridListBoxSelectionCurrentCellOptions.None
+            .TableOptions.ListBoxSelectionCurrentCellOptions = Syncfusion.Windows.Forms.Grid.GridListBoxSelectionCurrentCellOptions.None
             .TableOptions.SelectionBackColor = Color.FromArgb(192, 221, 252)
             .TableOptions.SelectionTextColor = Color.Black
 
@@ -155,7 +155,7 @@ Partial Public Class Regionen_Tree
 
         GridGroupingControl.EndUpdate(True)
         SimpleFilterBar.FilterText = ""
-        SimpleFilterBar.SetDataTable(dt)
+        SimpleFilterBar.SetDataTable(dt, False)
         ' For example, 1234 rows give "1.234 Treffer" if the thousands separator is a dot.
         SimpleFilterBar.HeaderDescription = NORNERIO.Standard.Components.clsGlobalFunctions.FormatTausendertrennzeichen(dt.Rows.Count) & " Treffer"
 

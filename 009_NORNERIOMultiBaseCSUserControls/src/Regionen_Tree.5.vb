@@ -73,7 +73,7 @@ Partial Public Class Regionen_Tree
                 End Select
 
                 'Tree mit Daten hinzufügen
-                If Tree_SelectNodeByGUID("", True) Then
+                If CanEdit("", True) Then
                     RaiseEvent NewRegion(GUID_Region)
                 End If
 
@@ -89,7 +89,7 @@ Partial Public Class Regionen_Tree
                 End Select
 
                 'neue Region hinzufügen
-                If Tree_SelectNodeByGUID("", True) Then
+                If CanEdit("", True) Then
 
                     'Node zum Tree hinzufügen
                     _IsInNewRegionMode = True
@@ -144,7 +144,7 @@ Partial Public Class Regionen_Tree
 
                 ' Renaming goes ahead only if the node can be selected again by its GUID.
                 ' BeginEdit then acts on whichever node is selected.
-                If Tree_SelectNodeByGUID(GUID_Region, True) = False Then Exit Sub
+                If CanEdit(GUID_Region, True) = False Then Exit Sub
 
                 'Umbenennen
                 trvGebiete.LabelEdit = True
@@ -165,7 +165,7 @@ Partial Public Class Regionen_Tree
 
                 ' Conversion to a single region runs only after the tree selection succeeds for
                 ' this GUID.
-                If Tree_SelectNodeByGUID(GUID_Region, True) Then
+                If CanEdit(GUID_Region, True) Then
                     'Konvertieren zu Gebiet
                     ConvertToSingle(GUID_Region)
                 End If
@@ -196,7 +196,7 @@ Partial Public Class Regionen_Tree
 
                     ' A grid row is grouped only if its region can also be selected in the tree.
                     ' Rows that fail this lookup are dropped silently.
-                    If Tree_SelectNodeByGUID(FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(i).Record.GetData.Item("GUID_Region").ToString), False) Then
+                    If CanEdit(FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(i).Record.GetData.Item("GUID_Region").ToString), False) Then
                         listOfGUID_Selected.Add(
                             FormatGUID_Std(GridGroupingControl.Table.SelectedRecords(i).Record.GetData.Item("GUID_Region").ToString))
                     End If
@@ -219,7 +219,7 @@ Partial Public Class Regionen_Tree
 
                 ' The tree node for the region currently loaded in the list must be selectable.
                 ' Otherwise NewRegion is not raised.
-                If Tree_SelectNodeByGUID(_ListView_LoadedGUID, True) Then
+                If CanEdit(_ListView_LoadedGUID, True) Then
                     RaiseEvent NewRegion(FormatGUID_Std(_ListView_LoadedGUID))
                 End If
 
@@ -252,7 +252,7 @@ Partial Public Class Regionen_Tree
                 End Select
 
                 'Tree selektieren (wird für Update benötigt)
-                If Tree_SelectNodeByGUID(GUID_Region, True) = False Then Exit Sub
+                If CanEdit(GUID_Region, True) = False Then Exit Sub
 
                 Dim objRegion As New clsRegion(_App, GUID_Region)
 
@@ -369,7 +369,7 @@ Partial Public Class Regionen_Tree
                 ' And evaluates both operands, so HasRights is called even when ID_Owner is 0.
                 ' Both conditions must hold to change the official status.
                 If _App.UserRights.ID_Owner > 0 And
-                    _App.User.HasRights(clsEnums.eUserRights.SetStatusOrSpiegelFlags, "", "", "") Then
+                    _App.User.HasRights(clsEnums.eUserRights.eEditOffiziellStatus, "", "", "") Then
                     '1. alle selektierten String - GUIDs in eine Sammlung speichern
                     Dim listOfGUID_Selected As New List(Of String)
 
@@ -400,7 +400,7 @@ Partial Public Class Regionen_Tree
             Case 200014
 
                 If _App.UserRights.ID_Owner > 0 And
-                    _App.User.HasRights(clsEnums.eUserRights.SetStatusOrSpiegelFlags, "", "", "") Then
+                    _App.User.HasRights(clsEnums.eUserRights.eEditOffiziellStatus, "", "", "") Then
                     '1. alle selektierten String - GUIDs in eine Sammlung speichern
                     Dim listOfGUID_Selected As New List(Of String)
 

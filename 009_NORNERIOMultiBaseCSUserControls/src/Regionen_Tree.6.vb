@@ -18,11 +18,11 @@ Partial Public Class Regionen_Tree
     ''' them by returning that group's rows to owner 0. It needs a nonzero group owner and the right
     ''' to mark regions official.
     ''' </summary>
-    Private Sub SetOffiziellStatus(oGUIDs As BaseClasses.clsGUIDCollection, NewOffiziellStatus As Boolean)
+    Private Sub SetOffiziellStatus(oGUIDs As clsGUIDCollection, NewOffiziellStatus As Boolean)
         If _App.UserRights.ID_Owner = 0 Then Exit Sub
 
         With _App.User
-            If .HasRights(BaseClasses.clsEnums.eUserRights.kannGebieteOffiziell, "", "", "") = False Then Exit Sub
+            If .HasRights(BaseClasses.clsEnums.eUserRights.eEditOffiziellStatus, "", "", "") = False Then Exit Sub
         End With
 
 
@@ -42,7 +42,7 @@ Partial Public Class Regionen_Tree
         Call UpdateList()
     End Sub
 #End Region
-    Private Sub SetFlagService(oGUIDs As BaseClasses.clsGUIDCollection, NewFlagService As Boolean)
+    Private Sub SetFlagService(oGUIDs As clsGUIDCollection, NewFlagService As Boolean)
         For Each Item As String In oGUIDs.Querys
             If NewFlagService Then
                 _App.Database.Execute("UPDATE tblRegionen SET Flag_Service=" & clsGlobalFunctions.FormatBoolean(True, _App.Database.OLEDBConnection) & " WHERE GUID_Region IN (" & Item & ")")
@@ -56,7 +56,7 @@ Partial Public Class Regionen_Tree
         Call UpdateList()
     End Sub
 
-    Private Sub ResetCloudUpload(oGUIDs As BaseClasses.clsGUIDCollection)
+    Private Sub ResetCloudUpload(oGUIDs As clsGUIDCollection)
         For Each Item As String In oGUIDs.Querys
             ' Only regions flagged for the service get their upload date cleared, which marks them
             ' for upload again.
@@ -149,7 +149,7 @@ Partial Public Class Regionen_Tree
         If Me.trvGebiete.SelectedNode Is Nothing Then Exit Sub
         Dim oRegion As Tag_Regionsdaten = CType(Me.trvGebiete.SelectedNode.Tag, Tag_Regionsdaten)
         Dim GUID As String = clsGlobalFunctions.FormatGUID_Std(oRegion.GUID_Region)
-        If Not Me.Item(GUID, False) Then Exit Sub
+        If Not CanEdit(GUID, False) Then Exit Sub
 
         ' Two of the fixed regions cannot be renamed. LabelEdit is switched off for the whole
         ' tree, not just this node.
@@ -373,7 +373,7 @@ Partial Public Class Regionen_Tree
             Dim oRegion As Tag_Regionsdaten = CType(Node_Selected.Tag, Tag_Regionsdaten)
 
             If oRegion.GUID_Region.Trim <> "" Then
-                If Me.Item(oRegion.GUID_Region.Trim, False) Then MarkierteKnoten.Add(oRegion.GUID_Region.Trim)
+                If CanEdit(oRegion.GUID_Region.Trim, False) Then MarkierteKnoten.Add(oRegion.GUID_Region.Trim)
             End If
 
             ' With the placeholder always present, a count below 2 means the dragged node failed
@@ -420,7 +420,7 @@ Partial Public Class Regionen_Tree
                                 For Each SelectedRecord As Syncfusion.Grouping.SelectedRecord In ThisGridGroupingControl.Table.SelectedRecords
                                     If SelectedRecord.Record.GetData().Item("GUID_Region").ToString.Trim <> "" Then
                                         If Not MarkierteKnoten.Contains(SelectedRecord.Record.GetData().Item("GUID_Region").ToString.Trim) Then
-                                            If Me.Item(SelectedRecord.Record.GetData().Item("GUID_Region").ToString.Trim, False) Then MarkierteKnoten.Add(SelectedRecord.Record.GetData().Item("GUID_Region").ToString.Trim)
+                                            If CanEdit(SelectedRecord.Record.GetData().Item("GUID_Region").ToString.Trim, False) Then MarkierteKnoten.Add(SelectedRecord.Record.GetData().Item("GUID_Region").ToString.Trim)
                                         End If
                                     End If
                                 Next

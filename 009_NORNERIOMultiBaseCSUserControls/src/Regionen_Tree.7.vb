@@ -40,37 +40,37 @@ Partial Public Class Regionen_Tree
         Kein = 3
     End Enum
 
-    Public Enum eSearchStatus As Integer
-        NichtVorhanden = 1
-        TreeView = 2
-        ListView = 3
-        TreeViewANDListView = 4
-    End Enum
+    ' set aside: declared twice (Regionen_Tree.2.vb): Public Enum eSearchStatus As Integer
+        ' set aside: declared twice (Regionen_Tree.2.vb): NichtVorhanden = 1
+        ' set aside: declared twice (Regionen_Tree.2.vb): TreeView = 2
+        ' set aside: declared twice (Regionen_Tree.2.vb): ListView = 3
+        ' set aside: declared twice (Regionen_Tree.2.vb): TreeViewANDListView = 4
+    ' set aside: declared twice (Regionen_Tree.2.vb): End Enum
 
 #Region "Befehle im Kotextmenü"
 
-    Private Const cCMenu_Tree_NewGroup As Int32 = 100001
-    Private Const cCMenu_Tree_Edit As Int32 = 100002
-    Private Const cCMenu_Tree_Rename As Int32 = 100003
-    Private Const cCMenu_Tree_Delete As Int32 = 100004
-    Private Const cCMenu_Tree_ResolveGroup As Int32 = 100005
-    Private Const cCMenu_Tree_NewRegion As Int32 = 100006
-    Private Const cCMenu_Tree_Refresh As Int32 = 100007
+    ' set aside: declared twice (Regionen_Tree.vb): Private Const cCMenu_Tree_NewGroup As Int32 = 100001
+    ' set aside: declared twice (Regionen_Tree.vb): Private Const cCMenu_Tree_Edit As Int32 = 100002
+    ' set aside: declared twice (Regionen_Tree.vb): Private Const cCMenu_Tree_Rename As Int32 = 100003
+    ' set aside: declared twice (Regionen_Tree.vb): Private Const cCMenu_Tree_Delete As Int32 = 100004
+    ' set aside: declared twice (Regionen_Tree.vb): Private Const cCMenu_Tree_ResolveGroup As Int32 = 100005
+    ' set aside: declared twice (Regionen_Tree.vb): Private Const cCMenu_Tree_NewRegion As Int32 = 100006
+    ' set aside: declared twice (Regionen_Tree.vb): Private Const cCMenu_Tree_Refresh As Int32 = 100007
 
-    Private Const cCMenu_List_CopyValue As Int32 = 200001
-    Private Const cCMenu_List_NewRegion As Int32 = 200002
-    Private Const cCMenu_List_Edit As Int32 = 200003
-    Private Const cCMenu_List_Rename As Int32 = 200004
-    Private Const cCMenu_List_Delete As Int32 = 200005
-    Private Const cCMenu_List_CreateGroup As Int32 = 200006
-    Private Const cCMenu_List_EditCloud As Int32 = 200008
-    Private Const cCMenu_List_EditCloud_SyncOn As Int32 = 200009
-    Private Const cCMenu_List_EditCloud_Reset_Upload As Int32 = 200010
-    Private Const cCMenu_List_EditCloud_Reset_Download As Int32 = 200011
-    Private Const cCMenu_List_EditCloud_SyncOff As Int32 = 200012
-    Private Const cCMenu_List_Offiziell As Int32 = 200013
-    Private Const cCMenu_List_OffiziellEin As Int32 = 200014
-    Private Const cCMenu_List_OffiziellAus As Int32 = 200015
+    ' set aside: declared twice (Regionen_Tree.vb): Private Const cCMenu_List_CopyValue As Int32 = 200001
+    ' set aside: declared twice (Regionen_Tree.vb): Private Const cCMenu_List_NewRegion As Int32 = 200002
+    ' set aside: declared twice (Regionen_Tree.vb): Private Const cCMenu_List_Edit As Int32 = 200003
+    ' set aside: declared twice (Regionen_Tree.vb): Private Const cCMenu_List_Rename As Int32 = 200004
+    ' set aside: declared twice (Regionen_Tree.vb): Private Const cCMenu_List_Delete As Int32 = 200005
+    ' set aside: declared twice (Regionen_Tree.vb): Private Const cCMenu_List_CreateGroup As Int32 = 200006
+    ' set aside: declared twice (Regionen_Tree.vb): Private Const cCMenu_List_EditCloud As Int32 = 200008
+    ' set aside: declared twice (Regionen_Tree.vb): Private Const cCMenu_List_EditCloud_SyncOn As Int32 = 200009
+    ' set aside: declared twice (Regionen_Tree.vb): Private Const cCMenu_List_EditCloud_Reset_Upload As Int32 = 200010
+    ' set aside: declared twice (Regionen_Tree.vb): Private Const cCMenu_List_EditCloud_Reset_Download As Int32 = 200011
+    ' set aside: declared twice (Regionen_Tree.vb): Private Const cCMenu_List_EditCloud_SyncOff As Int32 = 200012
+    ' set aside: declared twice (Regionen_Tree.vb): Private Const cCMenu_List_Offiziell As Int32 = 200013
+    ' set aside: declared twice (Regionen_Tree.vb): Private Const cCMenu_List_OffiziellEin As Int32 = 200014
+    ' set aside: declared twice (Regionen_Tree.vb): Private Const cCMenu_List_OffiziellAus As Int32 = 200015
 
 
 #End Region
@@ -217,7 +217,7 @@ Partial Public Class Regionen_Tree
         ' above zero.
         _ContextMenu_List.Items.Item(cCMenu_List_Edit.ToString).Enabled = (GridGroupingControl.Table.SelectedRecords.Count = 1)
         _ContextMenu_List.Items.Item(cCMenu_List_Rename.ToString).Enabled = (GridGroupingControl.Table.SelectedRecords.Count = 1)
-        _ContextMenu_List.Items.Item(cCMenu_List_NewRegion.ToString).Enabled = Access("", False)
+        _ContextMenu_List.Items.Item(cCMenu_List_NewRegion.ToString).Enabled = CanEdit("", False)
 
 
         Dim itm As ToolStripMenuItem = _ContextMenu_List.Items(cCMenu_List_Offiziell.ToString)

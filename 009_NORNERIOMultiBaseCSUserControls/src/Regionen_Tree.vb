@@ -62,7 +62,7 @@ Partial Public Class Regionen_Tree
         'SplitterMain.Panel1
         '
         Me.SplitterMain.Panel1.Controls.Add(Me.trvGebiete)
-        Me.SplitterMain.Panel1.PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.PanelStandardEditor
+        Me.SplitterMain.Panel1.PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.PanelClient
         Me.SplitterMain.Panel1MinSize = 250
         '
         'SplitterMain.Panel2
@@ -70,7 +70,7 @@ Partial Public Class Regionen_Tree
         Me.SplitterMain.Panel2.Controls.Add(Me.GridGroupingControl)
         Me.SplitterMain.Panel2.Controls.Add(Me.KryptonPanel1)
         Me.SplitterMain.Panel2.Controls.Add(Me.NavigationView)
-        Me.SplitterMain.Panel2.PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.PanelStandardEditor
+        Me.SplitterMain.Panel2.PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.PanelClient
         Me.SplitterMain.Panel2MinSize = 200
         Me.SplitterMain.Size = New System.Drawing.Size(888, 492)
         Me.SplitterMain.SplitterDistance = 250
@@ -150,7 +150,7 @@ Partial Public Class Regionen_Tree
         Me.KryptonPanel1.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.KryptonPanel1.Location = New System.Drawing.Point(0, 394)
         Me.KryptonPanel1.Name = "KryptonPanel1"
-        Me.KryptonPanel1.PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.PanelStandardEditor
+        Me.KryptonPanel1.PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.PanelClient
         Me.KryptonPanel1.Size = New System.Drawing.Size(633, 98)
         Me.KryptonPanel1.TabIndex = 6
         '
@@ -163,7 +163,7 @@ Partial Public Class Regionen_Tree
         Me.SimpleFilterBar.BackColor = System.Drawing.SystemColors.Control
         Me.SimpleFilterBar.BackgroundColor = System.Drawing.SystemColors.Control
         Me.SimpleFilterBar.BindingSourceAdditionalFilter = ""
-        Me.SimpleFilterBar.DBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.AccessKartei
+        Me.SimpleFilterBar.DBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess
         Me.SimpleFilterBar.Dock = System.Windows.Forms.DockStyle.Fill
         Me.SimpleFilterBar.ExcludeColumns = CType(resources.GetObject("SimpleFilterBar.ExcludeColumns"), System.Collections.Generic.List(Of String))
         Me.SimpleFilterBar.FieldCaptions = CType(resources.GetObject("SimpleFilterBar.FieldCaptions"), System.Collections.Generic.Dictionary(Of String, String))

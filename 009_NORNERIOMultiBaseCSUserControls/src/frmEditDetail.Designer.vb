@@ -215,7 +215,7 @@ Partial Class frmEditDetail
         Me.txtDetailValue.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtDetailValue.DataFilter = ""
         Me.txtDetailValue.DataTable = Nothing
-        Me.txtDetailValue.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.MehrereDataTables
+        Me.txtDetailValue.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtDetailValue.DisplayMember = ""
         Me.txtDetailValue.ExcludeSearchColumns = CType(resources.GetObject("txtDetailValue.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtDetailValue.InfoText = ""
@@ -261,7 +261,7 @@ Partial Class frmEditDetail
         Me.txtDetailValue.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtDetailValue.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtDetailValue.Ticks = CType(0, Long)
-        Me.txtDetailValue.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.CodeAuswahl
+        Me.txtDetailValue.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtDetailValue.Value = ""
         Me.txtDetailValue.ValueMember = ""
         Me.txtDetailValue.Visible = False

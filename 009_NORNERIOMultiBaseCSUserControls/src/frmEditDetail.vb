@@ -280,14 +280,14 @@ Public Class frmEditDetail
             Else
                 ' HierÜberschrift= UserField (String)
                 Select Case Application.Database.DBMS
-                    Case Standard.BaseClasses.Enums.eDBMS.MSSqlLocalDB, Standard.BaseClasses.Enums.eDBMS.MSSqlServer
+                    Case Standard.BaseClasses.Enums.eDBMS.eSQLServer
                         SQL = "SELECT DISTINCT(Wert) AS Wert FROM tblDetails WHERE UPPER(UserItem)=UPPER('" & UID_SQL & "')"
                     Case Else
                         SQL = "SELECT DISTINCT(Wert) AS Wert FROM tblDetails WHERE UserItem='" & UID_SQL & "'"
                 End Select
                 LIST = Application.NetObjects.Access.GetDataSet(Application.Database.OLEDBConnection, SQL, 0, False, Nothing, True, 0)
                 Select Case Application.Database.DBMS
-                    Case Standard.BaseClasses.Enums.eDBMS.MSSqlLocalDB, Standard.BaseClasses.Enums.eDBMS.MSSqlServer
+                    Case Standard.BaseClasses.Enums.eDBMS.eSQLServer
                         SQL = "SELECT DISTINCT(Wert) AS Wert FROM tblDetails WHERE UPPER(UserItem)=UPPER('" & UID_SQL & "') AND GUID_Daten IN (" & GUID_Daten_SQL & ")"
                     Case Else
                         SQL = "SELECT DISTINCT(Wert) AS Wert FROM tblDetails WHERE UserItem='" & UID_SQL & "' AND GUID_Daten IN (" & GUID_Daten_SQL & ")"
@@ -330,9 +330,9 @@ Public Class frmEditDetail
         OnlySearchColumns.Clear()
         OnlySearchColumns.Add(DisplayMember)
         With txtDetailValue
-            .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.CodeAuswahl
+            .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
             .OwnerForm = Me.ParentForm
-            .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.ComboBoxData_Arten, True, 6, BaseClasses.clsEnums.eAddInType.Keine, "ID_Art < 9999991", ""), DisplayMember, CStr(Application.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.ComboBoxData_Arten)), OnlySearchColumns)
+            .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Pflanzen, True, 6, BaseClasses.clsEnums.eAddInType.Unbekannt, "ID_Art < 9999991", ""), DisplayMember, CStr(Application.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Pflanzen)), OnlySearchColumns)
             .IsShowAllIfOnlyOneLeft = True
         End With
         If Not txtDetailValue.DisplayMember = DisplayMember Then txtDetailValue.DisplayMember = DisplayMember
@@ -410,10 +410,10 @@ Public Class frmEditDetail
         ' Daten edititieren prüfen, ob Schreibrecht vorliegt
         _GUID_Daten_Locked.Clear()
         _GUID_Daten_NoRight.Clear()
-        Application.NetObjects.LockItems.Items(BaseClasses.clsEnums.eLockEntity.Beobachtung) = GUID_Daten
-        Application.NetObjects.EditableItems.Items(BaseClasses.clsEnums.eEditableEntity.Beobachtung) = GUID_Daten
-        _GUID_Daten_Locked = Application.NetObjects.LockItems.Locked_Items(BaseClasses.clsEnums.eLockEntity.Beobachtung)
-        _GUID_Daten_NoRight = Application.NetObjects.EditableItems.No_Editable_Items(BaseClasses.clsEnums.eLockEntity.Beobachtung)
+        Application.NetObjects.LockItems.Items(BaseClasses.clsEnums.eLockEntity.Beobachtungen) = GUID_Daten
+        Application.NetObjects.EditableItems.Items(BaseClasses.clsEnums.eEditableEntity.Beobachtungen) = GUID_Daten
+        _GUID_Daten_Locked = Application.NetObjects.LockItems.Locked_Items(BaseClasses.clsEnums.eLockEntity.Beobachtungen)
+        _GUID_Daten_NoRight = Application.NetObjects.EditableItems.No_Editable_Items(BaseClasses.clsEnums.eLockEntity.Beobachtungen)
         For Each GUID As String In GUID_Daten
             If Not _GUID_Daten_Locked.Contains(GUID) AndAlso Not _GUID_Daten_NoRight.Contains(GUID) Then
                 EditGUIDs.Add(GUID)
@@ -516,8 +516,8 @@ Public Class frmEditDetail
             RaiseEvent BeobachtungenEdited()
             _HasSaved = True
         End If
-        Application.NetObjects.ComboBoxDatasets.Refresh(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.ComboBoxData_UserFields)
-        Application.NetObjects.ComboBoxDatasets.Refresh(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.ComboBoxData_UserItems)
+        Application.NetObjects.ComboBoxDatasets.Refresh(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.DatenDetailFieldsGlobal)
+        Application.NetObjects.ComboBoxDatasets.Refresh(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.DatenDetailFieldsUser)
         Return True
     End Function
 

@@ -113,7 +113,7 @@ Partial Class frmEditFile
         Me.txtDateRecording.ButtonTabStop = False
         Me.txtDateRecording.ButtonToolTip = "Datum auswählen ..."
         Me.txtDateRecording.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtDateRecording.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.[Standard]
+        Me.txtDateRecording.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtDateRecording.ContextMenuInt = Nothing
         Me.txtDateRecording.DisplayMember = ""
         Me.txtDateRecording.DisplayText = ""
@@ -177,7 +177,7 @@ Partial Class frmEditFile
         Me.txtTitel.ButtonTabStop = False
         Me.txtTitel.ButtonToolTip = ""
         Me.txtTitel.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtTitel.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.[Standard]
+        Me.txtTitel.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtTitel.ContextMenuInt = Nothing
         Me.txtTitel.DisplayMember = ""
         Me.txtTitel.DisplayText = ""
@@ -241,7 +241,7 @@ Partial Class frmEditFile
         Me.txtAutor.ButtonTabStop = False
         Me.txtAutor.ButtonToolTip = ""
         Me.txtAutor.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAutor.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.[Standard]
+        Me.txtAutor.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtAutor.ContextMenuInt = Nothing
         Me.txtAutor.DisplayMember = ""
         Me.txtAutor.DisplayText = ""
@@ -305,7 +305,7 @@ Partial Class frmEditFile
         Me.txtCopyright.ButtonTabStop = False
         Me.txtCopyright.ButtonToolTip = ""
         Me.txtCopyright.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtCopyright.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.[Standard]
+        Me.txtCopyright.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtCopyright.ContextMenuInt = Nothing
         Me.txtCopyright.DisplayMember = ""
         Me.txtCopyright.DisplayText = ""
@@ -369,7 +369,7 @@ Partial Class frmEditFile
         Me.txtFileURL.ButtonTabStop = False
         Me.txtFileURL.ButtonToolTip = ""
         Me.txtFileURL.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtFileURL.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.[Standard]
+        Me.txtFileURL.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtFileURL.ContextMenuInt = Nothing
         Me.txtFileURL.DisplayMember = ""
         Me.txtFileURL.DisplayText = ""
@@ -429,7 +429,7 @@ Partial Class frmEditFile
         Me.txtSynchronisation.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtSynchronisation.DataFilter = ""
         Me.txtSynchronisation.DataTable = Nothing
-        Me.txtSynchronisation.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.[Single]
+        Me.txtSynchronisation.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtSynchronisation.DisplayMember = ""
         Me.txtSynchronisation.ExcludeSearchColumns = CType(resources.GetObject("txtSynchronisation.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtSynchronisation.InfoText = ""
@@ -475,7 +475,7 @@ Partial Class frmEditFile
         Me.txtSynchronisation.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtSynchronisation.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtSynchronisation.Ticks = CType(0, Long)
-        Me.txtSynchronisation.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.eCodeList
+        Me.txtSynchronisation.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtSynchronisation.Value = ""
         Me.txtSynchronisation.ValueMember = ""
         Me.txtSynchronisation.VisibleColumns = CType(resources.GetObject("txtSynchronisation.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -495,7 +495,7 @@ Partial Class frmEditFile
         Me.txtBemerkung.ButtonTabStop = False
         Me.txtBemerkung.ButtonToolTip = ""
         Me.txtBemerkung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.[Standard]
+        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtBemerkung.ContextMenuInt = Nothing
         Me.txtBemerkung.DisplayMember = ""
         Me.txtBemerkung.DisplayText = ""
@@ -559,7 +559,7 @@ Partial Class frmEditFile
         Me.txtFilename.ButtonTabStop = False
         Me.txtFilename.ButtonToolTip = ""
         Me.txtFilename.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtFilename.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.[Standard]
+        Me.txtFilename.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtFilename.ContextMenuInt = Nothing
         Me.txtFilename.DisplayMember = ""
         Me.txtFilename.DisplayText = ""
@@ -623,7 +623,7 @@ Partial Class frmEditFile
         Me.txtGUIDFile.ButtonTabStop = False
         Me.txtGUIDFile.ButtonToolTip = ""
         Me.txtGUIDFile.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtGUIDFile.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.[Standard]
+        Me.txtGUIDFile.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtGUIDFile.ContextMenuInt = Nothing
         Me.txtGUIDFile.DisplayMember = ""
         Me.txtGUIDFile.DisplayText = ""
@@ -700,7 +700,7 @@ Partial Class frmEditFile
         Me.txtAutorOeffentlich.ButtonTabStop = False
         Me.txtAutorOeffentlich.ButtonToolTip = ""
         Me.txtAutorOeffentlich.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAutorOeffentlich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.[Standard]
+        Me.txtAutorOeffentlich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtAutorOeffentlich.ContextMenuInt = Nothing
         Me.txtAutorOeffentlich.DisplayMember = ""
         Me.txtAutorOeffentlich.DisplayText = ""
@@ -764,7 +764,7 @@ Partial Class frmEditFile
         Me.txtMotivbeschreibung.ButtonTabStop = False
         Me.txtMotivbeschreibung.ButtonToolTip = ""
         Me.txtMotivbeschreibung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtMotivbeschreibung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.[Standard]
+        Me.txtMotivbeschreibung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtMotivbeschreibung.ContextMenuInt = Nothing
         Me.txtMotivbeschreibung.DisplayMember = ""
         Me.txtMotivbeschreibung.DisplayText = ""
@@ -828,7 +828,7 @@ Partial Class frmEditFile
         Me.txtAuftragnehmer.ButtonTabStop = False
         Me.txtAuftragnehmer.ButtonToolTip = ""
         Me.txtAuftragnehmer.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAuftragnehmer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.[Standard]
+        Me.txtAuftragnehmer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtAuftragnehmer.ContextMenuInt = Nothing
         Me.txtAuftragnehmer.DisplayMember = ""
         Me.txtAuftragnehmer.DisplayText = ""
@@ -888,7 +888,7 @@ Partial Class frmEditFile
         Me.txtMotiv.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtMotiv.DataFilter = ""
         Me.txtMotiv.DataTable = Nothing
-        Me.txtMotiv.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.[Single]
+        Me.txtMotiv.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtMotiv.DisplayMember = ""
         Me.txtMotiv.ExcludeSearchColumns = CType(resources.GetObject("txtMotiv.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtMotiv.InfoText = ""
@@ -934,7 +934,7 @@ Partial Class frmEditFile
         Me.txtMotiv.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtMotiv.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtMotiv.Ticks = CType(0, Long)
-        Me.txtMotiv.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.eCodeList
+        Me.txtMotiv.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtMotiv.Value = ""
         Me.txtMotiv.ValueMember = ""
         Me.txtMotiv.VisibleColumns = CType(resources.GetObject("txtMotiv.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -949,7 +949,7 @@ Partial Class frmEditFile
         Me.txtFreigabe.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtFreigabe.DataFilter = ""
         Me.txtFreigabe.DataTable = Nothing
-        Me.txtFreigabe.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.[Single]
+        Me.txtFreigabe.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtFreigabe.DisplayMember = ""
         Me.txtFreigabe.ExcludeSearchColumns = CType(resources.GetObject("txtFreigabe.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtFreigabe.InfoText = ""
@@ -995,7 +995,7 @@ Partial Class frmEditFile
         Me.txtFreigabe.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtFreigabe.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtFreigabe.Ticks = CType(0, Long)
-        Me.txtFreigabe.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.eCodeList
+        Me.txtFreigabe.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtFreigabe.Value = ""
         Me.txtFreigabe.ValueMember = ""
         Me.txtFreigabe.VisibleColumns = CType(resources.GetObject("txtFreigabe.VisibleColumns"), System.Collections.Generic.List(Of String))

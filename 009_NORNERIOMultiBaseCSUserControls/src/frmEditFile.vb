@@ -77,13 +77,13 @@ Public Class frmEditFile
 
         'Synchronisation
         liNames.Clear()
-        liNames.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.BaseAttribut_Navision))
+        liNames.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Synchronisation))
         With Me.txtSynchronisation
-            .Type = FilterTextBox.eType.eCodeList
+            .Type = FilterTextBox.eType.DropDownList
             .OwnerForm = Me.ParentForm
-            .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.BaseAttribut_Navision, False, 0, , , _App.Filter.BaseFilterTypAllowed), _
-                          _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.BaseAttribut_Navision), _
-                          _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.BaseAttribut_Navision), _
+            .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Synchronisation, False, 0), _
+                          _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Synchronisation), _
+                          _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Synchronisation), _
                           liNames)
             .IsShowAllIfOnlyOneLeft = True
             ' Each list starts at "0", the same value that ClearData restores.
@@ -93,13 +93,13 @@ Public Class frmEditFile
 
         'Motive ...
         liNames.Clear()
-        liNames.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.BaseMotiv))
+        liNames.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Motiv))
         With Me.txtMotiv
-            .Type = FilterTextBox.eType.eCodeList
+            .Type = FilterTextBox.eType.DropDownList
             .OwnerForm = Me.ParentForm
-            .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.BaseMotiv, True, 0, , , _App.Filter.BaseFilterTypAllowed), _
-                          _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.BaseMotiv), _
-                          _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.BaseMotiv), _
+            .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Motiv, True, 0), _
+                          _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Motiv), _
+                          _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Motiv), _
                           liNames)
             .IsShowAllIfOnlyOneLeft = True
             .Value = "0"
@@ -108,13 +108,13 @@ Public Class frmEditFile
 
         'Freigaben ...
         liNames.Clear()
-        liNames.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.BaseFreigabe))
+        liNames.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Freigabe))
         With Me.txtFreigabe
-            .Type = FilterTextBox.eType.eCodeList
+            .Type = FilterTextBox.eType.DropDownList
             .OwnerForm = Me.ParentForm
-            .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.BaseFreigabe, True, 0, , , _App.Filter.BaseFilterTypAllowed), _
-                         _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.BaseFreigabe), _
-                         _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.BaseFreigabe), _
+            .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Freigabe, True, 0), _
+                         _App.NetObjects.ComboBoxDatasets.DisplayMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Freigabe), _
+                         _App.NetObjects.ComboBoxDatasets.ValueMember(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Freigabe), _
                          liNames)
             .IsShowAllIfOnlyOneLeft = True
             .Value = "0"

@@ -259,7 +259,7 @@ Partial Public Class frmMap
 
             ' The half-extents are stored in WGS84 units. The corners are projected only when the
             ' map projection differs from EPSG:4326.
-            If Not _App.NetObjects.CoordSys.get_IsEqual(_MapPROJ4) Then
+            If Not _App.NetObjects.CoordSys.IsEqual(_MapPROJ4) Then
                 _App.NetObjects.Projection.ProjectPoint(dblXMin, dblYMin, _MapPROJ4, _App.NetObjects.CoordSys.PROJ4String)
                 _App.NetObjects.Projection.ProjectPoint(dblXMax, dblYMax, _MapPROJ4, _App.NetObjects.CoordSys.PROJ4String)
             End If
@@ -495,7 +495,7 @@ Partial Public Class frmMap
 
                     _App.NetObjects.CoordSys.FromPROJ4String(objRasterItem.PROJ4)
 
-                    If Not _App.NetObjects.CoordSys.get_IsEqual(cProj4WGS) Then
+                    If Not _App.NetObjects.CoordSys.IsEqual(cProj4WGS) Then
                         _App.NetObjects.Projection.ProjectGeometry(objGeom, objRasterItem.PROJ4, cProj4WGS)
                     End If
 
@@ -555,7 +555,7 @@ Partial Public Class frmMap
 
     Private Sub ShowWMSInfo()
 
-        Dim sysBaseFormInputExt As frmInputExt = New frmInputExt
+        Dim sysBaseFormInputExt As NORNERIO.Standard.Components.Forms.frmInputExt = New NORNERIO.Standard.Components.Forms.frmInputExt
 
         ' Blank service info opens no dialog.
         If _WMSService.InfoText.Trim = "" Then Exit Sub
@@ -577,7 +577,7 @@ Partial Public Class frmMap
 
     Private Sub ShowLastURL()
 
-        Dim objForm As frmInputExt = New frmInputExt
+        Dim objForm As NORNERIO.Standard.Components.Forms.frmInputExt = New NORNERIO.Standard.Components.Forms.frmInputExt
 
         ' Before any URL has been called, nothing is shown.
         If _LastURL = "" Then Exit Sub

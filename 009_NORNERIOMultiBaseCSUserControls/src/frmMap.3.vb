@@ -167,7 +167,7 @@ Partial Public Class frmMap
 
 #Region "New and Destroy"
 
-    Public Sub New(Application As clsApplication, MapControlModus As clsMap.eMapControlModus)
+    Public Sub New(Application As NORNERIO.MultiBaseCS.BaseClasses.clsApplication, MapControlModus As clsMap.eMapControlModus)
         MyBase.New
 
         ' Dieser Aufruf ist für den Designer erforderlich.
@@ -315,8 +315,8 @@ Partial Public Class frmMap
             For Each oFeature As Feature In _FeatureSet_User_Points.Features
                 ' The string round-trip turns the DotSpatial feature geometry into a separate
                 ' NetTopologySuite geometry, so projecting it leaves the drawn feature untouched.
-                Dim strGeometryString As String = GeometryToString(oFeature.Geometry)
-                Geom = StringToGeometry(strGeometryString)
+                Dim strGeometryString As String = NORNERIO.Standard.GIS.clsFunctions.GeometryToString(oFeature.Geometry)
+                Geom = NORNERIO.Standard.GIS.clsFunctions.StringToGeometry(strGeometryString)
 
                 If ProjectGeom Then
                     ' A geometry is kept only if its projection succeeds; otherwise it is dropped
@@ -344,8 +344,8 @@ Partial Public Class frmMap
         ' ======== LINIEN ========
         If _FeatureSet_User_Lines.Features.Count > 0 Then
             For Each oFeature As Feature In _FeatureSet_User_Lines.Features
-                Dim strGeometryString As String = GeometryToString(oFeature.Geometry)
-                Geom = StringToGeometry(strGeometryString)
+                Dim strGeometryString As String = NORNERIO.Standard.GIS.clsFunctions.GeometryToString(oFeature.Geometry)
+                Geom = NORNERIO.Standard.GIS.clsFunctions.StringToGeometry(strGeometryString)
                 If ProjectGeom Then
                     If _App.NetObjects.Projection.ProjectGeometry(Geom, _App.NetObjects.CoordSys.EPSG, 4326) Then
                         Geoms.Add(Geom)
@@ -370,8 +370,8 @@ Partial Public Class frmMap
         ' ======== POLYGONE ========
         If _FeatureSet_User_Polygons.Features.Count > 0 Then
             For Each oFeature As Feature In _FeatureSet_User_Polygons.Features
-                Dim strGeometryString As String = GeometryToString(oFeature.Geometry)
-                Geom = StringToGeometry(strGeometryString)
+                Dim strGeometryString As String = NORNERIO.Standard.GIS.clsFunctions.GeometryToString(oFeature.Geometry)
+                Geom = NORNERIO.Standard.GIS.clsFunctions.StringToGeometry(strGeometryString)
 
                 If ProjectGeom Then
                     If _App.NetObjects.Projection.ProjectGeometry(Geom, _App.NetObjects.CoordSys.EPSG, 4326) Then

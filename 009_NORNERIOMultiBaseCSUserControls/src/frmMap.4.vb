@@ -117,7 +117,7 @@ Partial Public Class frmMap
         _Fundpunkt = New clsFundpunkt
         _Fundpunkt.SetNewFundpunkt(x, y, PROJ4)
 
-        Dim oFeature As IFeature = New Feature(New NetTopologySuite.Geometries.Coordinate(x, y))
+        Dim oFeature As IFeature = New Feature(New NetTopologySuite.Geometries.Point(x, y))
         _FeatureSet_Fundpunkt.Features.Clear()
         _FeatureSet_Fundpunkt.Features.Add(oFeature)
         ' The point keeps the caller's projection, so the next ReprojectMapObjects moves it
@@ -145,8 +145,8 @@ Partial Public Class frmMap
         ' The Lokal option and any unlisted value fall through to the database-backed catalog.
         ' Only Netzwerk reads the parameter file.
         Select Case _App.Optionen.LocalizationSettings.Images_SaveOptionMapParams
-            Case clsEnums.eSaveOptionMapParams.Lokal
-            Case clsEnums.eSaveOptionMapParams.Netzwerk
+            Case clsEnums.eSaveOptionMapParams.DataBase
+            Case clsEnums.eSaveOptionMapParams.XMLFile
                 _ImageCatalog = New clsImageCatalog(_App.Optionen.LocalizationSettings.Images_MapParamFile, _App.User.UserName, _App.Optionen.LocalizationSettings.Images_MapDir, _App.Version.AppTitle)
                 _ImageCatalog.IsSearchInSubDirectorys = _App.Optionen.LocalizationSettings.Images_IsReadMapSubDir
                 _ImageCatalog.InitData()
@@ -229,7 +229,7 @@ Partial Public Class frmMap
             If _MapExtent.Equals(NewExtent) Then Exit Sub
         End If
         Select Case _MapType
-            Case clsEnums.eMapTypes.Imagemaps
+            Case clsEnums.eMapTypes.Images
                 InitImageCatalog()
                 If _ImageCatalog Is Nothing Then
                     _IsLoadingNewMap = False
@@ -249,7 +249,7 @@ Partial Public Class frmMap
                     Exit Sub
                 End If
 
-            Case clsEnums.eMapTypes.WMSServer
+            Case clsEnums.eMapTypes.WMS
                 ShowWaitBar("Lade Karte ...")
                 Try
                     InitWMSServices()
@@ -376,7 +376,7 @@ Partial Public Class frmMap
         If MapLayer Is Nothing Then Exit Sub
 
         ' Neues Layer einfügen
-        Me.Map?.MapFrame?.Layers?.Insert(0, MapLayer)
+        Me.Map?.Layers?.Insert(0, MapLayer)
         ' Inserting at index 0 keeps the image under all overlays. CheckLayerPositions
         ' enforces the same order afterwards.
         _Layer_Image = MapLayer
@@ -401,12 +401,12 @@ Partial Public Class frmMap
         Dim TK25Item As clsRasterItem
 
         Select Case _MapType
-            Case clsEnums.eMapTypes.Imagemaps
+            Case clsEnums.eMapTypes.Images
                 _App.NetObjects.CoordSys.FromPROJ4String(_MapPROJ4)
                 stlReferenzsystem.Text = _App.NetObjects.CoordSys.Name
                 stlMap.Text = "Dateibasierte Karten"
 
-            Case clsEnums.eMapTypes.WMSServer
+            Case clsEnums.eMapTypes.WMS
                 _App.NetObjects.CoordSys.FromPROJ4String(_MapPROJ4)
                 stlReferenzsystem.Text = _App.NetObjects.CoordSys.Name
                 If Not _WMSService Is Nothing Then
@@ -559,7 +559,7 @@ Partial Public Class frmMap
         End If
 
 
-        BaseClasses.clsFunctions.UpdateRectToMap(Extent, Map.Width, Map.Height)
+        NORNERIO.Standard.GIS.clsFunctions.UpdateRectToMap(Extent, Map.Width, Map.Height)
 
         ' The image limit is read from the options on every call, so changes apply to the next
         ' load.
@@ -629,13 +629,13 @@ Partial Public Class frmMap
             _ContextMenuKartentypen = New ContextMenuStrip
 
             Select Case _MapType
-                Case clsEnums.eMapTypes.Imagemaps
+                Case clsEnums.eMapTypes.Images
 
-                Case clsEnums.eMapTypes.WMSServer
+                Case clsEnums.eMapTypes.WMS
                     KartenArt = _App.NetObjects.Registry.Get34uFormSetting("MultiBaseCS", cRegistryName, "LastUsedWMSGruppe", "")
 
                     InitWMSServices()
-                    ctlBase = _WMSServices.Groups
+                    ctlBase = New Microsoft.VisualBasic.Collection : For Each g As String In _WMSServices.Groups : ctlBase.Add(g) : Next
                     ' ctlBase is a one-based VB Collection. The SortedList orders group names
                     ' alphabetically and throws on a duplicate name.
                     For i As Integer = 1 To ctlBase.Count

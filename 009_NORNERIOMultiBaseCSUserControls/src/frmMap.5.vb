@@ -39,56 +39,56 @@ Partial Public Class frmMap
             ' uses to find it. All items share Menu_Clicked, which tells them apart.
             _ContextMenuBundeslandauswahl = New System.Windows.Forms.ContextMenuStrip
             'Deutschland
-            clsControls.AddToolStripMenuItem(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Ganz_Deutschland, clsEnums.eMenuConstants).ToString, "Deutschland", clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Ganz_Deutschland, Nothing, "", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+            clsControls.AddToolStripMenuItem(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.cMenu_Bundesland_Deutschland, clsEnums.eMenuConstants).ToString, "Deutschland", clsEnums.eMenuConstants.cMenu_Bundesland_Deutschland, Nothing, "", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
             clsControls.AddToolStripSeparator(_ContextMenuBundeslandauswahl, "", Nothing)
 
             'Baden Württemberg 
-            clsControls.AddToolStripMenuItem(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_BadenWürttemberg, clsEnums.eMenuConstants).ToString, "Baden-Württemberg", clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_BadenWürttemberg, Nothing, "", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+            clsControls.AddToolStripMenuItem(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.cMenu_Bundesland_Baden_Wuerttemberg, clsEnums.eMenuConstants).ToString, "Baden-Württemberg", clsEnums.eMenuConstants.cMenu_Bundesland_Baden_Wuerttemberg, Nothing, "", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
             'Bayern
-            clsControls.AddToolStripMenuItem(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Bayern, clsEnums.eMenuConstants).ToString, "Bayern", clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Bayern, Nothing, "", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+            clsControls.AddToolStripMenuItem(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.cMenu_Bundesland_Bayern, clsEnums.eMenuConstants).ToString, "Bayern", clsEnums.eMenuConstants.cMenu_Bundesland_Bayern, Nothing, "", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
             'Berlin
-            clsControls.AddToolStripMenuItem(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Berlin, clsEnums.eMenuConstants).ToString, "Berlin", clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Berlin, Nothing, "", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+            clsControls.AddToolStripMenuItem(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.cMenu_Bundesland_Berlin, clsEnums.eMenuConstants).ToString, "Berlin", clsEnums.eMenuConstants.cMenu_Bundesland_Berlin, Nothing, "", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
             'Brandenburg
-            clsControls.AddToolStripMenuItem(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Brandenburg, clsEnums.eMenuConstants).ToString, "Brandenburg", clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Brandenburg, Nothing, "", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+            clsControls.AddToolStripMenuItem(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.cMenu_Bundesland_Brandenburg, clsEnums.eMenuConstants).ToString, "Brandenburg", clsEnums.eMenuConstants.cMenu_Bundesland_Brandenburg, Nothing, "", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
             'Bremen
-            clsControls.AddToolStripMenuItem(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Bremen, clsEnums.eMenuConstants).ToString, "Bremen", clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Bremen, Nothing, "", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+            clsControls.AddToolStripMenuItem(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.cMenu_Bundesland_Bremen, clsEnums.eMenuConstants).ToString, "Bremen", clsEnums.eMenuConstants.cMenu_Bundesland_Bremen, Nothing, "", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
             'Hamburg
-            clsControls.AddToolStripMenuItem(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Hamburg, clsEnums.eMenuConstants).ToString, "Hamburg", clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Hamburg, Nothing, "", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+            clsControls.AddToolStripMenuItem(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.cMenu_Bundesland_Hamburg, clsEnums.eMenuConstants).ToString, "Hamburg", clsEnums.eMenuConstants.cMenu_Bundesland_Hamburg, Nothing, "", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
             'Hessen
-            clsControls.AddToolStripMenuItem(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Hessen, clsEnums.eMenuConstants).ToString, "Hessen", clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Hessen, Nothing, "", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+            clsControls.AddToolStripMenuItem(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.cMenu_Bundesland_Hessen, clsEnums.eMenuConstants).ToString, "Hessen", clsEnums.eMenuConstants.cMenu_Bundesland_Hessen, Nothing, "", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
             'Mecklenburg-Vorpommern
-            clsControls.AddToolStripMenuItem(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Mecklenburg_Vorpommern, clsEnums.eMenuConstants).ToString, "Mecklenburg-Vorpommern", clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Mecklenburg_Vorpommern, Nothing, "", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+            clsControls.AddToolStripMenuItem(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.cMenu_Bundesland_Mecklenburg_Vorpommern, clsEnums.eMenuConstants).ToString, "Mecklenburg-Vorpommern", clsEnums.eMenuConstants.cMenu_Bundesland_Mecklenburg_Vorpommern, Nothing, "", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
             'Niedersachsen
-            clsControls.AddToolStripMenuItem(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Niedersachsen, clsEnums.eMenuConstants).ToString, "Niedersachsen", clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Niedersachsen, Nothing, "", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+            clsControls.AddToolStripMenuItem(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.cMenu_Bundesland_Niedersachsen, clsEnums.eMenuConstants).ToString, "Niedersachsen", clsEnums.eMenuConstants.cMenu_Bundesland_Niedersachsen, Nothing, "", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
             'Nordrhein-Westfalen
-            clsControls.AddToolStripMenuItem(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Nordrhein_Westfalen, clsEnums.eMenuConstants).ToString, "Nordrhein-Westfalen", clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Nordrhein_Westfalen, Nothing, "", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+            clsControls.AddToolStripMenuItem(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.cMenu_Bundesland_Nordrhein_Westfalen, clsEnums.eMenuConstants).ToString, "Nordrhein-Westfalen", clsEnums.eMenuConstants.cMenu_Bundesland_Nordrhein_Westfalen, Nothing, "", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
             'Rheinland-Pfalz
-            clsControls.AddToolStripMenuItem(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Rheinland_Pfalz, clsEnums.eMenuConstants).ToString, "Rheinland-Pfalz", clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Rheinland_Pfalz, Nothing, "", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+            clsControls.AddToolStripMenuItem(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.cMenu_Bundesland_Rheinland_Pfalz, clsEnums.eMenuConstants).ToString, "Rheinland-Pfalz", clsEnums.eMenuConstants.cMenu_Bundesland_Rheinland_Pfalz, Nothing, "", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
             'Saarland
-            clsControls.AddToolStripMenuItem(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Saarland, clsEnums.eMenuConstants).ToString, "Saarland", clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Saarland, Nothing, "", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+            clsControls.AddToolStripMenuItem(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.cMenu_Bundesland_Saarland, clsEnums.eMenuConstants).ToString, "Saarland", clsEnums.eMenuConstants.cMenu_Bundesland_Saarland, Nothing, "", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
             'Sachsen
-            clsControls.AddToolStripMenuItem(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Sachsen, clsEnums.eMenuConstants).ToString, "Sachsen", clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Sachsen, Nothing, "", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+            clsControls.AddToolStripMenuItem(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.cMenu_Bundesland_Sachsen, clsEnums.eMenuConstants).ToString, "Sachsen", clsEnums.eMenuConstants.cMenu_Bundesland_Sachsen, Nothing, "", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
             'Sachsen-Anhalt
-            clsControls.AddToolStripMenuItem(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Sachsen_Anhalt, clsEnums.eMenuConstants).ToString, "Sachsen-Anhalt", clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Sachsen_Anhalt, Nothing, "", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+            clsControls.AddToolStripMenuItem(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.cMenu_Bundesland_Sachsen_Anhalt, clsEnums.eMenuConstants).ToString, "Sachsen-Anhalt", clsEnums.eMenuConstants.cMenu_Bundesland_Sachsen_Anhalt, Nothing, "", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
             'Schleswig-Holstein
-            clsControls.AddToolStripMenuItem(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Schleswig_Holstein, clsEnums.eMenuConstants).ToString, "Schleswig-Holstein", clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Schleswig_Holstein, Nothing, "", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+            clsControls.AddToolStripMenuItem(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.cMenu_Bundesland_Schleswig_Holstein, clsEnums.eMenuConstants).ToString, "Schleswig-Holstein", clsEnums.eMenuConstants.cMenu_Bundesland_Schleswig_Holstein, Nothing, "", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
             'Thüringen
-            clsControls.AddToolStripMenuItem(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Thueringen, clsEnums.eMenuConstants).ToString, "Thüringen", clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Thueringen, Nothing, "", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
+            clsControls.AddToolStripMenuItem(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.cMenu_Bundesland_Thueringen, clsEnums.eMenuConstants).ToString, "Thüringen", clsEnums.eMenuConstants.cMenu_Bundesland_Thueringen, Nothing, "", ToolStripItemDisplayStyle.Text, AddressOf Menu_Clicked, Keys.None)
 
 
             ' The menu becomes reachable only through this ribbon button.
@@ -112,23 +112,23 @@ Partial Public Class frmMap
         '**************************************************************************************************************************************************************
 
 
-        BaseClasses.clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_BadenWürttemberg, clsEnums.eMenuConstants).ToString, _Bundesland.Bundesland = 20001)
-        BaseClasses.clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Bayern, clsEnums.eMenuConstants).ToString, _Bundesland.Bundesland = 20002)
-        BaseClasses.clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Brandenburg, clsEnums.eMenuConstants).ToString, _Bundesland.Bundesland = 20003)
-        BaseClasses.clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Berlin, clsEnums.eMenuConstants).ToString, _Bundesland.Bundesland = 20017)
-        BaseClasses.clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Bremen, clsEnums.eMenuConstants).ToString, _Bundesland.Bundesland = 20004)
-        BaseClasses.clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Ganz_Deutschland, clsEnums.eMenuConstants).ToString, _Bundesland.Bundesland = 20016)
-        BaseClasses.clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Hamburg, clsEnums.eMenuConstants).ToString, _Bundesland.Bundesland = 20005)
-        BaseClasses.clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Hessen, clsEnums.eMenuConstants).ToString, _Bundesland.Bundesland = 20006)
-        BaseClasses.clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Mecklenburg_Vorpommern, clsEnums.eMenuConstants).ToString, _Bundesland.Bundesland = 20007)
-        BaseClasses.clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Niedersachsen, clsEnums.eMenuConstants).ToString, _Bundesland.Bundesland = 20008)
-        BaseClasses.clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Nordrhein_Westfalen, clsEnums.eMenuConstants).ToString, _Bundesland.Bundesland = 20009)
-        BaseClasses.clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Rheinland_Pfalz, clsEnums.eMenuConstants).ToString, _Bundesland.Bundesland = 20010)
-        BaseClasses.clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Saarland, clsEnums.eMenuConstants).ToString, _Bundesland.Bundesland = 20011)
-        BaseClasses.clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Sachsen, clsEnums.eMenuConstants).ToString, _Bundesland.Bundesland = 20012)
-        BaseClasses.clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Sachsen_Anhalt, clsEnums.eMenuConstants).ToString, _Bundesland.Bundesland = 20013)
-        BaseClasses.clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Schleswig_Holstein, clsEnums.eMenuConstants).ToString, _Bundesland.Bundesland = 20014)
-        BaseClasses.clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.Frm_Map_Menu_Bundesland_Thueringen, clsEnums.eMenuConstants).ToString, _Bundesland.Bundesland = 20015)
+        BaseClasses.clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.cMenu_Bundesland_Baden_Wuerttemberg, clsEnums.eMenuConstants).ToString, _Bundesland.Bundesland = 20001)
+        BaseClasses.clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.cMenu_Bundesland_Bayern, clsEnums.eMenuConstants).ToString, _Bundesland.Bundesland = 20002)
+        BaseClasses.clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.cMenu_Bundesland_Brandenburg, clsEnums.eMenuConstants).ToString, _Bundesland.Bundesland = 20003)
+        BaseClasses.clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.cMenu_Bundesland_Berlin, clsEnums.eMenuConstants).ToString, _Bundesland.Bundesland = 20017)
+        BaseClasses.clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.cMenu_Bundesland_Bremen, clsEnums.eMenuConstants).ToString, _Bundesland.Bundesland = 20004)
+        BaseClasses.clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.cMenu_Bundesland_Deutschland, clsEnums.eMenuConstants).ToString, _Bundesland.Bundesland = 20016)
+        BaseClasses.clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.cMenu_Bundesland_Hamburg, clsEnums.eMenuConstants).ToString, _Bundesland.Bundesland = 20005)
+        BaseClasses.clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.cMenu_Bundesland_Hessen, clsEnums.eMenuConstants).ToString, _Bundesland.Bundesland = 20006)
+        BaseClasses.clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.cMenu_Bundesland_Mecklenburg_Vorpommern, clsEnums.eMenuConstants).ToString, _Bundesland.Bundesland = 20007)
+        BaseClasses.clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.cMenu_Bundesland_Niedersachsen, clsEnums.eMenuConstants).ToString, _Bundesland.Bundesland = 20008)
+        BaseClasses.clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.cMenu_Bundesland_Nordrhein_Westfalen, clsEnums.eMenuConstants).ToString, _Bundesland.Bundesland = 20009)
+        BaseClasses.clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.cMenu_Bundesland_Rheinland_Pfalz, clsEnums.eMenuConstants).ToString, _Bundesland.Bundesland = 20010)
+        BaseClasses.clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.cMenu_Bundesland_Saarland, clsEnums.eMenuConstants).ToString, _Bundesland.Bundesland = 20011)
+        BaseClasses.clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.cMenu_Bundesland_Sachsen, clsEnums.eMenuConstants).ToString, _Bundesland.Bundesland = 20012)
+        BaseClasses.clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.cMenu_Bundesland_Sachsen_Anhalt, clsEnums.eMenuConstants).ToString, _Bundesland.Bundesland = 20013)
+        BaseClasses.clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.cMenu_Bundesland_Schleswig_Holstein, clsEnums.eMenuConstants).ToString, _Bundesland.Bundesland = 20014)
+        BaseClasses.clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, CType(clsEnums.eMenuConstants.cMenu_Bundesland_Thueringen, clsEnums.eMenuConstants).ToString, _Bundesland.Bundesland = 20015)
 
     End Sub
 

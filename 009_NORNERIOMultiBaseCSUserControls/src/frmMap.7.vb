@@ -368,7 +368,8 @@ Partial Public Class frmMap
     ''' The handler switches to the detailed map first and then zooms to the box in the projection
     ''' reported by the overview.
     ''' </summary>
-    Private Sub OverViewMap_SelectBoxFinal(SelectBox As Extent, Proj4 As String) Handles OverViewMap.SelectBoxFinal
+    Private Sub OverViewMap_SelectBoxFinal(Links As Double, Unten As Double, Rechts As Double, Oben As Double, Proj4 As String) Handles OverViewMap.SelectBoxFinal
+        Dim SelectBox As New Extent(Links, Unten, Rechts, Oben)
 
         SetNewMapModus(clsMap.eMapModus.Map)
         ZoomToRect(SelectBox, Proj4)

@@ -17,8 +17,8 @@ Partial Public Class frmMap
     Private _MapClickPoint As System.Drawing.Point
     Private _WMSServices As NORNERIO.Standard.GIS.clsWMSServices
     Private _WMSService As NORNERIO.Standard.GIS.clsWMSService
-    Private _Ribbon As NORNERIO.Standard.KryptonEx.clsRibbon
-    Private _MapPROJ4 As String
+    Private _Ribbon As New NORNERIO.Standard.KryptonEx.clsRibbon
+    Private _MapPROJ4 As String = ""
     Private _MapExtent As DotSpatial.Data.Extent
     Private _WMS_Gruppe As String
     Private _IsClosing As Boolean
@@ -56,18 +56,18 @@ Partial Public Class frmMap
     Private _FeatureSet_User_Lines As DotSpatial.Data.IFeatureSet
     Private _FeatureSet_User_Polygons As DotSpatial.Data.IFeatureSet
     Private _Layer_Image As DotSpatial.Controls.IMapLayer
-    Private _Layer_Fundpunkt As DotSpatial.Controls.IMapFeatureLayer
-    Private _Layer_Polygons As DotSpatial.Controls.IMapFeatureLayer
-    Private _Layer_PolyLines As DotSpatial.Controls.IMapFeatureLayer
-    Private _Layer_Points As DotSpatial.Controls.IMapFeatureLayer
-    Private _Layer_User_Points As DotSpatial.Controls.IMapFeatureLayer
-    Private _Layer_User_Lines As DotSpatial.Controls.IMapFeatureLayer
-    Private _Layer_User_Polygons As DotSpatial.Controls.IMapFeatureLayer
+    Private _Layer_Fundpunkt As DotSpatial.Symbology.FeatureLayer
+    Private _Layer_Polygons As DotSpatial.Symbology.FeatureLayer
+    Private _Layer_PolyLines As DotSpatial.Symbology.FeatureLayer
+    Private _Layer_Points As DotSpatial.Symbology.FeatureLayer
+    Private _Layer_User_Points As DotSpatial.Symbology.FeatureLayer
+    Private _Layer_User_Lines As DotSpatial.Symbology.FeatureLayer
+    Private _Layer_User_Polygons As DotSpatial.Symbology.FeatureLayer
     Private Const cProj4WGS As String = "+proj=longlat +ellps=WGS84 +datum=WGS84 +no_defs"
     Private Const cPointExtentDiffX As Double = 0.02
     Private Const cPointExtentDiffY As Double = 0.006
     Private transitionManager As DevExpress.Utils.Animation.TransitionManager
-    Private transition2 As DevExpress.Utils.Animation.Transition
+    Private transition2 As New DevExpress.Utils.Animation.Transition
     Private pictureEdit As DevExpress.XtraEditors.PictureEdit
     Private Const cRibbon_Group_Fundpunkt As Integer = 1000
     Private Const cRibbon_Group_Kartenmodus As Integer = 1001
@@ -152,7 +152,7 @@ Partial Public Class frmMap
         Me.TimerCoords = New System.Windows.Forms.Timer(Me.components)
         Me.KryptonSplitContainer = New ComponentFactory.Krypton.Toolkit.KryptonSplitContainer()
         Me.SearchPlaces = New NORNERIO.MultiBaseCS.UserControls.SearchPlaces()
-        Me.OverViewMap = New NORNERIO.MultiBaseCS.UserControls.OverViewMap()
+        Me.OverViewMap = New NORNERIO.MultiBaseCS.UserControls.DevEx.OverViewMap()
         Me.Map = New DotSpatial.Controls.Map()
         Me.KryptonRibbon = New ComponentFactory.Krypton.Ribbon.KryptonRibbon()
         Me.Tab_Fundpunktanzeige = New ComponentFactory.Krypton.Ribbon.KryptonRibbonTab()
@@ -257,7 +257,7 @@ Partial Public Class frmMap
         Me.SearchPlaces.Name = "SearchPlaces"
         clsProxyProperties4.Password = ""
         clsProxyProperties4.Port = 0
-        clsProxyProperties4.ProxyType = NORNERIO.Standard.BaseClasses.Enums.eProxyType.None
+        clsProxyProperties4.ProxyType = NORNERIO.Standard.BaseClasses.Enums.eProxyType.eNoProxy
         clsProxyProperties4.URL = ""
         clsProxyProperties4.UserName = ""
         Me.SearchPlaces.Size = New System.Drawing.Size(250, 278)
@@ -357,5 +357,5 @@ Partial Public Class frmMap
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents OverViewMap As NORNERIO.MultiBaseCS.UserControls.OverViewMap
+    Friend WithEvents OverViewMap As NORNERIO.MultiBaseCS.UserControls.DevEx.OverViewMap
 End Class

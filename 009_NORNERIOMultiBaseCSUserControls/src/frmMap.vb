@@ -281,7 +281,7 @@ Partial Public Class frmMap
 
             Select Case _MapType
 
-                Case clsEnums.eMapTypes.OnlineMaps_PlugIn
+                Case clsEnums.eMapTypes.WMS
 
                     ' Only the online plug-in type builds the map type menu.
                     Me.InsertMaps()
@@ -413,9 +413,9 @@ Partial Public Class frmMap
 
 #Region "Dynamisches Erstellen von Menüs"
 
-    Private WithEvents _ContextMenuBundeslandauswahl As ContextMenuStrip
-    Private WithEvents _ContextMenuKartentypen As ContextMenuStrip
-    Private WithEvents _ContextMenuDigitalisieren As ContextMenuStrip
+    Private WithEvents _ContextMenuBundeslandauswahl As New ContextMenuStrip
+    Private WithEvents _ContextMenuKartentypen As New ContextMenuStrip
+    Private WithEvents _ContextMenuDigitalisieren As New ContextMenuStrip
 
 
 #End Region

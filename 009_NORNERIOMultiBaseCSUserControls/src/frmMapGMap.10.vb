@@ -210,11 +210,11 @@ Partial Public Class frmMapGMap
             Case YandexHybridMapProvider.Instance.DbId
 
                 Return 5003
-            Case BingMapProvider.Instance.DbId
+            Case BingMapProviderAPI.Instance.DbId
                 Return 444
-            Case BingSatelliteMapProvider.Instance.DbId
+            Case BingSatelliteMapProviderAPI.Instance.DbId
                 Return 555
-            Case BingHybridMapProvider.Instance.DbId
+            Case BingHybridMapProviderAPI.Instance.DbId
                 Return 666
         End Select
         ' Unlisted providers, including other Yandex and Bing variants, fall through to 0.

@@ -103,25 +103,25 @@ Partial Public Class frmMapGMap
     GMapControl.MaxZoom = 17
 
     Try
-      Dim _Last_Map As String = _App.NetObjects.Registry.Get34uFormSetting(Application.Version.AppTitle, cRegistryName, "GMap_LastMapType", GMapProviders.OpenStreetMapGermanyProvider.Instance.Id.ToString)
+      Dim _Last_Map As String = _App.NetObjects.Registry.Get34uFormSetting(Application.Version.AppTitle, cRegistryName, "GMap_LastMapType", GMap.NET.MapProviders.OpenStreetMapGermanyProvider.Instance.Id.ToString)
       ' A stored plain OpenStreetMap choice, or a map in the exclude list, is replaced by the
       ' German OpenStreetMap provider. The replacement is also saved back so it sticks.
       Select Case _Last_Map
-        Case GMapProviders.OpenStreetMapProvider.Instance.Id.ToString
-          _App.NetObjects.Registry.Save34uFormSetting(Application.Version.AppTitle, cRegistryName, "GMap_LastMapType", GMapProviders.OpenStreetMapGermanyProvider.Instance.Id.ToString)
-          _Last_Map = GMapProviders.OpenStreetMapGermanyProvider.Instance.Id.ToString
+        Case GMap.NET.MapProviders.OpenStreetMapProvider.Instance.Id.ToString
+          _App.NetObjects.Registry.Save34uFormSetting(Application.Version.AppTitle, cRegistryName, "GMap_LastMapType", GMap.NET.MapProviders.OpenStreetMapGermanyProvider.Instance.Id.ToString)
+          _Last_Map = GMap.NET.MapProviders.OpenStreetMapGermanyProvider.Instance.Id.ToString
         Case Else
       End Select
 
       If _App.ExcludeGMapMaps.Contains(clsGlobalFunctions.FormatGUID_Std(_Last_Map)) Then
-        _App.NetObjects.Registry.Save34uFormSetting(Application.Version.AppTitle, cRegistryName, "GMap_LastMapType", GMapProviders.OpenStreetMapGermanyProvider.Instance.Id.ToString)
-        _Last_Map = GMapProviders.OpenStreetMapGermanyProvider.Instance.Id.ToString
+        _App.NetObjects.Registry.Save34uFormSetting(Application.Version.AppTitle, cRegistryName, "GMap_LastMapType", GMap.NET.MapProviders.OpenStreetMapGermanyProvider.Instance.Id.ToString)
+        _Last_Map = GMap.NET.MapProviders.OpenStreetMapGermanyProvider.Instance.Id.ToString
       End If
 
       Dim _Maps As clsGMapMaps = _App.NetObjects.GetWMTSProvider
       Dim _MapProvider As GMapProvider = _Maps.GetMapProvider(_Last_Map)
       If _MapProvider Is Nothing Then
-        GMapControl.MapProvider = GMapProviders.OpenStreetMapGermanyProvider.Instance
+        GMapControl.MapProvider = GMap.NET.MapProviders.OpenStreetMapGermanyProvider.Instance
       Else
         GMapControl.MapProvider = _MapProvider
         ' The provider's own max zoom range is only applied when it declares one. The min zoom is
@@ -132,7 +132,7 @@ Partial Public Class frmMapGMap
         GMapControl.MinZoom = _Maps.GetMapProviderMinZoom(_MapProvider.Id.ToString)
       End If
     Catch ex As Exception
-      GMapControl.MapProvider = GMapProviders.OpenStreetMapGermanyProvider.Instance
+      GMapControl.MapProvider = GMap.NET.MapProviders.OpenStreetMapGermanyProvider.Instance
     End Try
 
     ' The current zoom is pulled into the provider's range before the limits are set.
@@ -247,10 +247,10 @@ Partial Public Class frmMapGMap
 
     ' Each line only applies while no mode is set yet. The first allowed kind in the order
     ' polygon, line, rectangle, point becomes the default draw mode.
-    If _User_Edit_LastMode = clsMap.eMapFunction.Nothing And AllowUserDrawPolygons = True Then _User_Edit_LastMode = clsMap.eMapFunction.DrawPolygon
-    If _User_Edit_LastMode = clsMap.eMapFunction.Nothing And AllowUserDrawLines = True Then _User_Edit_LastMode = clsMap.eMapFunction.DrawLine
-    If _User_Edit_LastMode = clsMap.eMapFunction.Nothing And AllowUserDrawRects = True Then _User_Edit_LastMode = clsMap.eMapFunction.DrawRect
-    If _User_Edit_LastMode = clsMap.eMapFunction.Nothing And AllowUserDrawPoints = True Then _User_Edit_LastMode = clsMap.eMapFunction.DrawPoint
+    If _User_Edit_LastMode = Nothing And AllowUserDrawPolygons = True Then _User_Edit_LastMode = clsMap.eMapFunction.DrawPolygon
+    If _User_Edit_LastMode = Nothing And AllowUserDrawLines = True Then _User_Edit_LastMode = clsMap.eMapFunction.DrawLine
+    If _User_Edit_LastMode = Nothing And AllowUserDrawRects = True Then _User_Edit_LastMode = clsMap.eMapFunction.DrawRect
+    If _User_Edit_LastMode = Nothing And AllowUserDrawPoints = True Then _User_Edit_LastMode = clsMap.eMapFunction.DrawPoint
 
     RefreshButtons()
     RefreshStatus()
@@ -402,7 +402,7 @@ Partial Public Class frmMapGMap
 
                 Dim _p1 As GPoint = GMapControl.FromLatLngToLocal(_User_Points(_Ptr - 1))
                 Dim _p2 As GPoint = GMapControl.FromLatLngToLocal(_User_Points(_Ptr))
-                e.Graphics.DrawLine(_UserPen, New Point(CInt(_p1.X), CInt(_p1.Y)), New Point(CInt(_p2.X), CInt(_p2.Y)))
+                e.Graphics.DrawLine(_UserPen, New System.Drawing.Point(CInt(_p1.X), CInt(_p1.Y)), New System.Drawing.Point(CInt(_p2.X), CInt(_p2.Y)))
               End Using
             Next
 
@@ -413,7 +413,7 @@ Partial Public Class frmMapGMap
             _UserPen.Width = _User_Pen_Width
 
             Dim _p1 As GPoint = GMapControl.FromLatLngToLocal(_User_Points(_User_Points.Count - 1))
-            e.Graphics.DrawLine(_UserPen, New Point(CInt(_p1.X), CInt(_p1.Y)), _User_Point_Current)
+            e.Graphics.DrawLine(_UserPen, New System.Drawing.Point(CInt(_p1.X), CInt(_p1.Y)), _User_Point_Current)
           End Using
 
         End If
@@ -431,7 +431,7 @@ Partial Public Class frmMapGMap
 
                 Dim _p1 As GPoint = GMapControl.FromLatLngToLocal(_User_Points(_Ptr - 1))
                 Dim _p2 As GPoint = GMapControl.FromLatLngToLocal(_User_Points(_Ptr))
-                e.Graphics.DrawLine(_UserPen, New Point(CInt(_p1.X), CInt(_p1.Y)), New Point(CInt(_p2.X), CInt(_p2.Y)))
+                e.Graphics.DrawLine(_UserPen, New System.Drawing.Point(CInt(_p1.X), CInt(_p1.Y)), New System.Drawing.Point(CInt(_p2.X), CInt(_p2.Y)))
               End Using
             Next
 
@@ -442,7 +442,7 @@ Partial Public Class frmMapGMap
             _UserPen.Width = _User_Pen_Width
 
             Dim _p1 As GPoint = GMapControl.FromLatLngToLocal(_User_Points(_User_Points.Count - 1))
-            e.Graphics.DrawLine(_UserPen, New Point(CInt(_p1.X), CInt(_p1.Y)), _User_Point_Current)
+            e.Graphics.DrawLine(_UserPen, New System.Drawing.Point(CInt(_p1.X), CInt(_p1.Y)), _User_Point_Current)
           End Using
 
           Using _UserPen As New Pen(_User_Pen_Color)
@@ -450,7 +450,7 @@ Partial Public Class frmMapGMap
             _UserPen.Width = _User_Pen_Width
 
             Dim _p1 As GPoint = GMapControl.FromLatLngToLocal(_User_Points(0))
-            e.Graphics.DrawLine(_UserPen, New Point(CInt(_p1.X), CInt(_p1.Y)), _User_Point_Current)
+            e.Graphics.DrawLine(_UserPen, New System.Drawing.Point(CInt(_p1.X), CInt(_p1.Y)), _User_Point_Current)
           End Using
 
         End If
@@ -518,14 +518,14 @@ Partial Public Class frmMapGMap
 
     For Each _WMSServiceKey As String In WMSServices.GetWMSServiceKeysSortedByIDSort
 
-      If Not Me.Item(_WMSServiceKey) Then
+      If Not Me.IsOverlayVisible(_WMSServiceKey) Then
         Continue For
       End If
 
       Dim _WMSService As clsWMSService = WMSServices.GetWMSServiceByKey(_WMSServiceKey)
 
       Dim _Extent_WGS84 As New Extent(_WGS84_MinX, _WGS84_MinY, _WGS84_MaxX, _WGS84_MaxY)
-      If _WMSService.ServiceExtentWGS84.Intersects(_Extent_WGS84) = False Then
+      If CType(_WMSService.ServiceExtentWGS84, Extent).Intersects(_Extent_WGS84) = False Then
         'Der Layer liegt nicht im sichtbaren Bereich
         Continue For
       End If

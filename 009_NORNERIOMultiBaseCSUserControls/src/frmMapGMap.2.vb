@@ -369,10 +369,10 @@ Partial Public Class frmMapGMap
         End Get
     End Property
 
-    Private _ContextMenuBundeslandauswahl As New ContextMenuStrip
-    Private _ContextMenuKartentypen As New ContextMenuStrip
-    Private _ContextMenuOverlays As New ContextMenuStrip
-    Private _ContextMenuDigitalisieren As New ContextMenuStrip
+    Private WithEvents _ContextMenuBundeslandauswahl As New ContextMenuStrip
+    Private WithEvents _ContextMenuKartentypen As New ContextMenuStrip
+    Private WithEvents _ContextMenuOverlays As New ContextMenuStrip
+    Private WithEvents _ContextMenuDigitalisieren As New ContextMenuStrip
 
     Public Sub New(ByVal Application As clsApplication, ByVal MapControlModus As clsMap.eMapControlModus)
 

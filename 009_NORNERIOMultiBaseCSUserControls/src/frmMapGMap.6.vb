@@ -19,7 +19,7 @@ Imports ComponentFactory.Krypton.Toolkit
 Imports GMap.Net.CacheProviders
 Imports NORNERIO.Standard.BaseClasses.Enums
 Imports NORNERIO.MultiBaseCS.BaseClasses
-Imports GMap.Net.MapProviders
+' set aside: repeat of an import above: Imports GMap.Net.MapProviders
 Imports NORNERIO.Standard.GIS
 Imports ComponentFactory.Krypton.Ribbon
 
@@ -103,7 +103,7 @@ Partial Public Class frmMapGMap
     ''' Any exception is swallowed, so disposing never throws. The cache reference is cleared after
     ''' disposal.
     ''' </summary>
-    Public Sub Dispose()
+    Public Overloads Sub Dispose()
 
         Try
 
@@ -279,7 +279,7 @@ Partial Public Class frmMapGMap
     ''' The clsBundesland object is created once and reused. The overview map is refreshed and the
     ''' current map mode reapplied for the new state.
     ''' </summary>
-    Private Sub SetNewBundesland(ByVal Bundesland As Enums.eBundeslaender)
+    Private Sub SetNewBundesland(ByVal Bundesland As NORNERIO.Standard.BaseClasses.Enums.eBundeslaender)
 
         If _Bundesland Is Nothing Then
             _Bundesland = New clsBundesland(Bundesland)
@@ -449,7 +449,7 @@ Partial Public Class frmMapGMap
                         x.Visible = True
                         ' Providers whose formatted Id is in ExcludeGMapMaps are hidden each time
                         ' the menu opens.
-                        If _App.ExcludeGMapMaps.Contains(_App.NetObjects.Functions.FormatGUID_Std(MapProvider.Id.ToString())) = True Then x.Visible = False
+                        If _App.ExcludeGMapMaps.Contains(NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(MapProvider.Id.ToString())) = True Then x.Visible = False
 
                         ' Only the provider currently shown on the map is checked.
                         If MapProvider.Id = Me.GMapControl.MapProvider.Id Then
@@ -467,7 +467,7 @@ Partial Public Class frmMapGMap
                     MapProvider = CType(Item.Tag, GMapProvider)
 
                     Item.Visible = True
-                    If _App.ExcludeGMapMaps.Contains(_App.NetObjects.Functions.FormatGUID_Std(MapProvider.Id.ToString())) = True Then Item.Visible = False
+                    If _App.ExcludeGMapMaps.Contains(NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(MapProvider.Id.ToString())) = True Then Item.Visible = False
 
                     If MapProvider.Id = Me.GMapControl.MapProvider.Id Then
                         Item.Checked = True
@@ -500,26 +500,26 @@ Partial Public Class frmMapGMap
             ' "Deutschland" comes first, above a separator, followed by the states in alphabetical
             ' order. Each item's name is the enum text and its tag the enum value, and every item
             ' goes to Menu_Clicked.
-            CC.AddToolStripMenuItem(Me._ContextMenuBundeslandauswahl, clsEnums.eMenuConstants.DEU.ToString, "Deutschland", clsEnums.eMenuConstants.DEU, , , , AddressOf Menu_Clicked)
+            CC.AddToolStripMenuItem(Me._ContextMenuBundeslandauswahl, clsEnums.eMenuConstants.cMenu_Bundesland_Deutschland.ToString, "Deutschland", clsEnums.eMenuConstants.cMenu_Bundesland_Deutschland, , , , AddressOf Menu_Clicked)
 
             CC.AddToolStripSeparator(Me._ContextMenuBundeslandauswahl)
 
-            CC.AddToolStripMenuItem(Me._ContextMenuBundeslandauswahl, clsEnums.eMenuConstants.BW.ToString, "Baden-Württemberg", clsEnums.eMenuConstants.BW, , , , AddressOf Menu_Clicked)
-            CC.AddToolStripMenuItem(Me._ContextMenuBundeslandauswahl, clsEnums.eMenuConstants.BY.ToString, "Bayern", clsEnums.eMenuConstants.BY, , , , AddressOf Menu_Clicked)
-            CC.AddToolStripMenuItem(Me._ContextMenuBundeslandauswahl, clsEnums.eMenuConstants.BE.ToString, "Berlin", clsEnums.eMenuConstants.BE, , , , AddressOf Menu_Clicked)
-            CC.AddToolStripMenuItem(Me._ContextMenuBundeslandauswahl, clsEnums.eMenuConstants.BB.ToString, "Brandenburg", clsEnums.eMenuConstants.BB, , , , AddressOf Menu_Clicked)
-            CC.AddToolStripMenuItem(Me._ContextMenuBundeslandauswahl, clsEnums.eMenuConstants.HB.ToString, "Bremen", clsEnums.eMenuConstants.HB, , , , AddressOf Menu_Clicked)
-            CC.AddToolStripMenuItem(Me._ContextMenuBundeslandauswahl, clsEnums.eMenuConstants.HH.ToString, "Hamburg", clsEnums.eMenuConstants.HH, , , , AddressOf Menu_Clicked)
-            CC.AddToolStripMenuItem(Me._ContextMenuBundeslandauswahl, clsEnums.eMenuConstants.HE.ToString, "Hessen", clsEnums.eMenuConstants.HE, , , , AddressOf Menu_Clicked)
-            CC.AddToolStripMenuItem(Me._ContextMenuBundeslandauswahl, clsEnums.eMenuConstants.MV.ToString, "Mecklenburg-Vorpommern", clsEnums.eMenuConstants.MV, , , , AddressOf Menu_Clicked)
-            CC.AddToolStripMenuItem(Me._ContextMenuBundeslandauswahl, clsEnums.eMenuConstants.NI.ToString, "Niedersachsen", clsEnums.eMenuConstants.NI, , , , AddressOf Menu_Clicked)
-            CC.AddToolStripMenuItem(Me._ContextMenuBundeslandauswahl, clsEnums.eMenuConstants.NW.ToString, "Nordrhein-Westfalen", clsEnums.eMenuConstants.NW, , , , AddressOf Menu_Clicked)
-            CC.AddToolStripMenuItem(Me._ContextMenuBundeslandauswahl, clsEnums.eMenuConstants.RP.ToString, "Rheinland-Pfalz", clsEnums.eMenuConstants.RP, , , , AddressOf Menu_Clicked)
-            CC.AddToolStripMenuItem(Me._ContextMenuBundeslandauswahl, clsEnums.eMenuConstants.SL.ToString, "Saarland", clsEnums.eMenuConstants.SL, , , , AddressOf Menu_Clicked)
-            CC.AddToolStripMenuItem(Me._ContextMenuBundeslandauswahl, clsEnums.eMenuConstants.SN.ToString, "Sachsen", clsEnums.eMenuConstants.SN, , , , AddressOf Menu_Clicked)
-            CC.AddToolStripMenuItem(Me._ContextMenuBundeslandauswahl, clsEnums.eMenuConstants.ST.ToString, "Sachsen-Anhalt", clsEnums.eMenuConstants.ST, , , , AddressOf Menu_Clicked)
-            CC.AddToolStripMenuItem(Me._ContextMenuBundeslandauswahl, clsEnums.eMenuConstants.SH.ToString, "Schleswig-Holstein", clsEnums.eMenuConstants.SH, , , , AddressOf Menu_Clicked)
-            CC.AddToolStripMenuItem(Me._ContextMenuBundeslandauswahl, clsEnums.eMenuConstants.TH.ToString, "Thüringen", clsEnums.eMenuConstants.TH, , , , AddressOf Menu_Clicked)
+            CC.AddToolStripMenuItem(Me._ContextMenuBundeslandauswahl, clsEnums.eMenuConstants.cMenu_Bundesland_Baden_Wuerttemberg.ToString, "Baden-Württemberg", clsEnums.eMenuConstants.cMenu_Bundesland_Baden_Wuerttemberg, , , , AddressOf Menu_Clicked)
+            CC.AddToolStripMenuItem(Me._ContextMenuBundeslandauswahl, clsEnums.eMenuConstants.cMenu_Bundesland_Bayern.ToString, "Bayern", clsEnums.eMenuConstants.cMenu_Bundesland_Bayern, , , , AddressOf Menu_Clicked)
+            CC.AddToolStripMenuItem(Me._ContextMenuBundeslandauswahl, clsEnums.eMenuConstants.cMenu_Bundesland_Berlin.ToString, "Berlin", clsEnums.eMenuConstants.cMenu_Bundesland_Berlin, , , , AddressOf Menu_Clicked)
+            CC.AddToolStripMenuItem(Me._ContextMenuBundeslandauswahl, clsEnums.eMenuConstants.cMenu_Bundesland_Brandenburg.ToString, "Brandenburg", clsEnums.eMenuConstants.cMenu_Bundesland_Brandenburg, , , , AddressOf Menu_Clicked)
+            CC.AddToolStripMenuItem(Me._ContextMenuBundeslandauswahl, clsEnums.eMenuConstants.cMenu_Bundesland_Bremen.ToString, "Bremen", clsEnums.eMenuConstants.cMenu_Bundesland_Bremen, , , , AddressOf Menu_Clicked)
+            CC.AddToolStripMenuItem(Me._ContextMenuBundeslandauswahl, clsEnums.eMenuConstants.cMenu_Bundesland_Hamburg.ToString, "Hamburg", clsEnums.eMenuConstants.cMenu_Bundesland_Hamburg, , , , AddressOf Menu_Clicked)
+            CC.AddToolStripMenuItem(Me._ContextMenuBundeslandauswahl, clsEnums.eMenuConstants.cMenu_Bundesland_Hessen.ToString, "Hessen", clsEnums.eMenuConstants.cMenu_Bundesland_Hessen, , , , AddressOf Menu_Clicked)
+            CC.AddToolStripMenuItem(Me._ContextMenuBundeslandauswahl, clsEnums.eMenuConstants.cMenu_Bundesland_Mecklenburg_Vorpommern.ToString, "Mecklenburg-Vorpommern", clsEnums.eMenuConstants.cMenu_Bundesland_Mecklenburg_Vorpommern, , , , AddressOf Menu_Clicked)
+            CC.AddToolStripMenuItem(Me._ContextMenuBundeslandauswahl, clsEnums.eMenuConstants.cMenu_Bundesland_Niedersachsen.ToString, "Niedersachsen", clsEnums.eMenuConstants.cMenu_Bundesland_Niedersachsen, , , , AddressOf Menu_Clicked)
+            CC.AddToolStripMenuItem(Me._ContextMenuBundeslandauswahl, clsEnums.eMenuConstants.cMenu_Bundesland_Nordrhein_Westfalen.ToString, "Nordrhein-Westfalen", clsEnums.eMenuConstants.cMenu_Bundesland_Nordrhein_Westfalen, , , , AddressOf Menu_Clicked)
+            CC.AddToolStripMenuItem(Me._ContextMenuBundeslandauswahl, clsEnums.eMenuConstants.cMenu_Bundesland_Rheinland_Pfalz.ToString, "Rheinland-Pfalz", clsEnums.eMenuConstants.cMenu_Bundesland_Rheinland_Pfalz, , , , AddressOf Menu_Clicked)
+            CC.AddToolStripMenuItem(Me._ContextMenuBundeslandauswahl, clsEnums.eMenuConstants.cMenu_Bundesland_Saarland.ToString, "Saarland", clsEnums.eMenuConstants.cMenu_Bundesland_Saarland, , , , AddressOf Menu_Clicked)
+            CC.AddToolStripMenuItem(Me._ContextMenuBundeslandauswahl, clsEnums.eMenuConstants.cMenu_Bundesland_Sachsen.ToString, "Sachsen", clsEnums.eMenuConstants.cMenu_Bundesland_Sachsen, , , , AddressOf Menu_Clicked)
+            CC.AddToolStripMenuItem(Me._ContextMenuBundeslandauswahl, clsEnums.eMenuConstants.cMenu_Bundesland_Sachsen_Anhalt.ToString, "Sachsen-Anhalt", clsEnums.eMenuConstants.cMenu_Bundesland_Sachsen_Anhalt, , , , AddressOf Menu_Clicked)
+            CC.AddToolStripMenuItem(Me._ContextMenuBundeslandauswahl, clsEnums.eMenuConstants.cMenu_Bundesland_Schleswig_Holstein.ToString, "Schleswig-Holstein", clsEnums.eMenuConstants.cMenu_Bundesland_Schleswig_Holstein, , , , AddressOf Menu_Clicked)
+            CC.AddToolStripMenuItem(Me._ContextMenuBundeslandauswahl, clsEnums.eMenuConstants.cMenu_Bundesland_Thueringen.ToString, "Thüringen", clsEnums.eMenuConstants.cMenu_Bundesland_Thueringen, , , , AddressOf Menu_Clicked)
 
             '-------------------------------------------------------------------------------------------------------
             ButtonRibbon.ContextMenuStrip = Me._ContextMenuBundeslandauswahl

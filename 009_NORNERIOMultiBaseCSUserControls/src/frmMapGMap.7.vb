@@ -39,22 +39,22 @@ Partial Public Class frmMapGMap
 
         ' Item names must equal the enum member names, e.g. "Bundesland_Bayern". _Bundesland must
         ' be set before this menu opens.
-        clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, BaseClasses.clsEnums.eMenuConstants.Bundesland_BadenWürttemberg.ToString, _Bundesland.Bundesland = BaseClasses.clsEnums.eMenuConstants.Bundesland_BadenWürttemberg)
+        clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, BaseClasses.clsEnums.eMenuConstants.cMenu_Bundesland_Baden_Wuerttemberg.ToString, _Bundesland.Bundesland = BaseClasses.clsEnums.eMenuConstants.cMenu_Bundesland_Baden_Wuerttemberg)
         clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, BaseClasses.clsEnums.eMenuConstants.cMenu_Bundesland_Bayern.ToString, _Bundesland.Bundesland = BaseClasses.clsEnums.eMenuConstants.cMenu_Bundesland_Bayern)
         clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, BaseClasses.clsEnums.eMenuConstants.cMenu_Bundesland_Berlin.ToString, _Bundesland.Bundesland = BaseClasses.clsEnums.eMenuConstants.cMenu_Bundesland_Berlin)
         clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, BaseClasses.clsEnums.eMenuConstants.cMenu_Bundesland_Brandenburg.ToString, _Bundesland.Bundesland = BaseClasses.clsEnums.eMenuConstants.cMenu_Bundesland_Brandenburg)
         clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, BaseClasses.clsEnums.eMenuConstants.cMenu_Bundesland_Bremen.ToString, _Bundesland.Bundesland = BaseClasses.clsEnums.eMenuConstants.cMenu_Bundesland_Bremen)
         clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, BaseClasses.clsEnums.eMenuConstants.cMenu_Bundesland_Hamburg.ToString, _Bundesland.Bundesland = BaseClasses.clsEnums.eMenuConstants.cMenu_Bundesland_Hamburg)
         clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, BaseClasses.clsEnums.eMenuConstants.cMenu_Bundesland_Hessen.ToString, _Bundesland.Bundesland = BaseClasses.clsEnums.eMenuConstants.cMenu_Bundesland_Hessen)
-        clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, BaseClasses.clsEnums.eMenuConstants.Bundesland_MecklenburgVorpommern.ToString, _Bundesland.Bundesland = BaseClasses.clsEnums.eMenuConstants.Bundesland_MecklenburgVorpommern)
+        clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, BaseClasses.clsEnums.eMenuConstants.cMenu_Bundesland_Mecklenburg_Vorpommern.ToString, _Bundesland.Bundesland = BaseClasses.clsEnums.eMenuConstants.cMenu_Bundesland_Mecklenburg_Vorpommern)
         clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, BaseClasses.clsEnums.eMenuConstants.cMenu_Bundesland_Niedersachsen.ToString, _Bundesland.Bundesland = BaseClasses.clsEnums.eMenuConstants.cMenu_Bundesland_Niedersachsen)
-        clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, BaseClasses.clsEnums.eMenuConstants.Bundesland_NordrheinWestfalen.ToString, _Bundesland.Bundesland = BaseClasses.clsEnums.eMenuConstants.Bundesland_NordrheinWestfalen)
-        clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, BaseClasses.clsEnums.eMenuConstants.Bundesland_RheinlandPfalz.ToString, _Bundesland.Bundesland = BaseClasses.clsEnums.eMenuConstants.Bundesland_RheinlandPfalz)
+        clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, BaseClasses.clsEnums.eMenuConstants.cMenu_Bundesland_Nordrhein_Westfalen.ToString, _Bundesland.Bundesland = BaseClasses.clsEnums.eMenuConstants.cMenu_Bundesland_Nordrhein_Westfalen)
+        clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, BaseClasses.clsEnums.eMenuConstants.cMenu_Bundesland_Rheinland_Pfalz.ToString, _Bundesland.Bundesland = BaseClasses.clsEnums.eMenuConstants.cMenu_Bundesland_Rheinland_Pfalz)
         clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, BaseClasses.clsEnums.eMenuConstants.cMenu_Bundesland_Saarland.ToString, _Bundesland.Bundesland = BaseClasses.clsEnums.eMenuConstants.cMenu_Bundesland_Saarland)
         clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, BaseClasses.clsEnums.eMenuConstants.cMenu_Bundesland_Sachsen.ToString, _Bundesland.Bundesland = BaseClasses.clsEnums.eMenuConstants.cMenu_Bundesland_Sachsen)
-        clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, BaseClasses.clsEnums.eMenuConstants.Bundesland_SachsenAnhalt.ToString, _Bundesland.Bundesland = BaseClasses.clsEnums.eMenuConstants.Bundesland_SachsenAnhalt)
-        clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, BaseClasses.clsEnums.eMenuConstants.Bundesland_SchleswigHolstein.ToString, _Bundesland.Bundesland = BaseClasses.clsEnums.eMenuConstants.Bundesland_SchleswigHolstein)
-        clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, BaseClasses.clsEnums.eMenuConstants.Bundesland_Thüringen.ToString, _Bundesland.Bundesland = BaseClasses.clsEnums.eMenuConstants.Bundesland_Thüringen)
+        clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, BaseClasses.clsEnums.eMenuConstants.cMenu_Bundesland_Sachsen_Anhalt.ToString, _Bundesland.Bundesland = BaseClasses.clsEnums.eMenuConstants.cMenu_Bundesland_Sachsen_Anhalt)
+        clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, BaseClasses.clsEnums.eMenuConstants.cMenu_Bundesland_Schleswig_Holstein.ToString, _Bundesland.Bundesland = BaseClasses.clsEnums.eMenuConstants.cMenu_Bundesland_Schleswig_Holstein)
+        clsGlobalFunctions.SetMenuItemChecked(_ContextMenuBundeslandauswahl, BaseClasses.clsEnums.eMenuConstants.cMenu_Bundesland_Thueringen.ToString, _Bundesland.Bundesland = BaseClasses.clsEnums.eMenuConstants.cMenu_Bundesland_Thueringen)
 
     End Sub
 
@@ -527,7 +527,8 @@ Partial Public Class frmMapGMap
 
     End Sub
 
-    Private Sub OverViewMap_SelectBoxFinal(SelectBox As Extent, Proj4 As String) Handles OverViewMap.SelectBoxFinal
+    Private Sub OverViewMap_SelectBoxFinal(Links As Double, Unten As Double, Rechts As Double, Oben As Double, Proj4 As String) Handles OverViewMap.SelectBoxFinal
+        Dim SelectBox As New Extent(Links, Unten, Rechts, Oben)
         ' Same order as for a double-clicked sheet: load the box's system, project the corners to
         ' WGS 84 when it differs, then show the map and zoom.
         _App.NetObjects.CoordSys.FromPROJ4String(Proj4)

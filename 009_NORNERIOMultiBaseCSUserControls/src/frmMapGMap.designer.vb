@@ -23,7 +23,7 @@ Partial Public Class frmMapGMap
         Me.TimerOverViewIcon = New System.Windows.Forms.Timer(Me.components)
         Me.KryptonSplitContainer = New ComponentFactory.Krypton.Toolkit.KryptonSplitContainer()
         Me.SearchPlaces = New NORNERIO.MultiBaseCS.UserControls.SearchPlaces()
-        Me.OverViewMap = New NORNERIO.MultiBaseCS.UserControls.OverViewMap()
+        Me.OverViewMap = New NORNERIO.MultiBaseCS.UserControls.DevEx.OverViewMap()
         Me.KryptonRibbon = New ComponentFactory.Krypton.Ribbon.KryptonRibbon()
         Me.Tab_Fundpunktanzeige = New ComponentFactory.Krypton.Ribbon.KryptonRibbonTab()
         Me.StatusStrip.SuspendLayout()
@@ -174,7 +174,7 @@ Partial Public Class frmMapGMap
         ClsApplication1.ErrorDebugInfo = ""
         ClsApplication1.ErrorLine = 0
         ClsApplication1.ErrorNumber = 0
-        ClsApplication1.IsConnectedToInternet = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eInternetConnectState.Unknown
+        ClsApplication1.IsConnectedToInternet = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eInternetConnectState.Unchecked
         ClsApplication1.Messages_HasShown = CType(resources.GetObject("ClsApplication1.Messages_HasShown"), System.Collections.Generic.List(Of Integer))
         Me.SearchPlaces.Application = ClsApplication1
         Me.SearchPlaces.BackColor = System.Drawing.SystemColors.ControlLight
@@ -198,7 +198,7 @@ Partial Public Class frmMapGMap
         ClsApplication2.ErrorDebugInfo = ""
         ClsApplication2.ErrorLine = 0
         ClsApplication2.ErrorNumber = 0
-        ClsApplication2.IsConnectedToInternet = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eInternetConnectState.Unknown
+        ClsApplication2.IsConnectedToInternet = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eInternetConnectState.Unchecked
         ClsApplication2.Messages_HasShown = CType(resources.GetObject("ClsApplication2.Messages_HasShown"), System.Collections.Generic.List(Of Integer))
         Me.OverViewMap.Application = ClsApplication2
         Me.OverViewMap.Caption_Color = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
@@ -207,7 +207,7 @@ Partial Public Class frmMapGMap
         Me.OverViewMap.Caption_Text = ""
         Me.OverViewMap.FileName = ""
         Me.OverViewMap.Fundpunkt_Visible = False
-        Me.OverViewMap.Genauigkeit = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eToleranz_Fundpunktkarte.Deciplin_bis_10m
+        Me.OverViewMap.Genauigkeit = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eToleranz_Fundpunktkarte.genau_bis_100_m
         Me.OverViewMap.IsShowContextMenu = False
         Me.OverViewMap.IsShowInfos = False
         Me.OverViewMap.IsShowProgressBar = False
@@ -215,12 +215,12 @@ Partial Public Class frmMapGMap
         Me.OverViewMap.IsShowRasterInfo = True
         Me.OverViewMap.Legend_Position = New System.Drawing.Point(0, 0)
         Me.OverViewMap.Location = New System.Drawing.Point(366, 13)
-        Me.OverViewMap.MapType = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eMapType.Raster_File
+        Me.OverViewMap.MapType = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eMapType.Fundpunktkarte
         Me.OverViewMap.MaxLayers = 1
         Me.OverViewMap.Name = "OverViewMap"
         Me.OverViewMap.RasterColor = System.Drawing.Color.Gray
         Me.OverViewMap.RasterSelectionColor = System.Drawing.Color.Red
-        Me.OverViewMap.RasterType = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eRasterType.Flurkarte
+        Me.OverViewMap.RasterType = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eRasterType.TK25
         Me.OverViewMap.RasterWidth = 0.5R
         Me.OverViewMap.SelectionColor = System.Drawing.Color.Red
         Me.OverViewMap.Size = New System.Drawing.Size(216, 150)
@@ -272,7 +272,7 @@ Partial Public Class frmMapGMap
     End Sub
 
     Friend WithEvents StatusStrip As StatusStrip
-    Friend WithEvents OverViewMap As OverViewMap
+    Friend WithEvents OverViewMap As NORNERIO.MultiBaseCS.UserControls.DevEx.OverViewMap
     Friend WithEvents GMapControl As GMap.NET.WindowsForms.GMapControl
     Friend WithEvents stlReferenzsystem As ToolStripStatusLabel
     Friend WithEvents stlRasterItem As ToolStripStatusLabel
@@ -288,9 +288,9 @@ Partial Public Class frmMapGMap
     Friend WithEvents KryptonRibbon As ComponentFactory.Krypton.Ribbon.KryptonRibbon
     Friend WithEvents Tab_Fundpunktanzeige As ComponentFactory.Krypton.Ribbon.KryptonRibbonTab
 
-    Private WithEvents _ContextMenuBundeslandauswahl As ContextMenuStrip
-    Private WithEvents _ContextMenuKartentypen As ContextMenuStrip
-    Private WithEvents _ContextMenuOverlays As ContextMenuStrip
-    Private WithEvents _ContextMenuDigitalisieren As ContextMenuStrip
+    ' set aside: repeat of the field in frmMapGMap.2.vb: Private WithEvents _ContextMenuBundeslandauswahl As ContextMenuStrip
+    ' set aside: repeat of the field in frmMapGMap.2.vb: Private WithEvents _ContextMenuKartentypen As ContextMenuStrip
+    ' set aside: repeat of the field in frmMapGMap.2.vb: Private WithEvents _ContextMenuOverlays As ContextMenuStrip
+    ' set aside: repeat of the field in frmMapGMap.2.vb: Private WithEvents _ContextMenuDigitalisieren As ContextMenuStrip
 
 End Class

@@ -38,7 +38,7 @@ Partial Public Class frmMapGMap
     Private _MapModus As clsMap.eMapModus
     Private _MapFunction As clsMap.eMapFunction
     Private _Bundesland As NORNERIO.Standard.GIS.clsBundesland
-    Private _Ribbon As NORNERIO.Standard.KryptonEx.clsRibbon
+    Private _Ribbon As New NORNERIO.Standard.KryptonEx.clsRibbon
     Private _DialogResult As DialogResult
     Private _FundpunktRasterItem As NORNERIO.Standard.GIS.clsRasterItem
 
@@ -143,48 +143,48 @@ Partial Public Class frmMapGMap
     ''' The overlay properties stay Nothing until they are assigned. Any code that runs before then
     ''' must not use them.
     ''' </summary>
-    Private Property OL_FindSpots As GMap.NET.WindowsForms.GMapOverlay
+    ' set aside: repeat of frmMapGMap.2.vb: Private Property OL_FindSpots As GMap.NET.WindowsForms.GMapOverlay
 #End Region
 
 #Region "Punkte"
-    Private Property OL_Points As GMap.NET.WindowsForms.GMapOverlay
+    ' set aside: repeat of frmMapGMap.2.vb: Private Property OL_Points As GMap.NET.WindowsForms.GMapOverlay
 #End Region
 
 #Region "Linien"
-    Private Property OL_Lines As GMap.NET.WindowsForms.GMapOverlay
+    ' set aside: repeat of frmMapGMap.2.vb: Private Property OL_Lines As GMap.NET.WindowsForms.GMapOverlay
 #End Region
 
 #Region "Polygone"
-    Private Property OL_Polygons As GMap.NET.WindowsForms.GMapOverlay
+    ' set aside: repeat of frmMapGMap.2.vb: Private Property OL_Polygons As GMap.NET.WindowsForms.GMapOverlay
 #End Region
 
 #Region "UserPunkte"
-    Private Property OL_User_Points As GMap.NET.WindowsForms.GMapOverlay
+    ' set aside: repeat of frmMapGMap.2.vb: Private Property OL_User_Points As GMap.NET.WindowsForms.GMapOverlay
 #End Region
 
 #Region "UserLinien"
-    Private Property OL_User_Lines As GMap.NET.WindowsForms.GMapOverlay
+    ' set aside: repeat of frmMapGMap.2.vb: Private Property OL_User_Lines As GMap.NET.WindowsForms.GMapOverlay
 #End Region
 
 #Region "UserPolygone"
-    Private Property OL_User_Polygons As GMap.NET.WindowsForms.GMapOverlay
+    ' set aside: repeat of frmMapGMap.2.vb: Private Property OL_User_Polygons As GMap.NET.WindowsForms.GMapOverlay
 #End Region
 
 #End Region
 
 #Region "Sonstiges"
 
-    Private Property MapControlModus As clsMap.eMapControlModus
+    ' set aside: repeat of frmMapGMap.2.vb: Private Property MapControlModus As clsMap.eMapControlModus
 
-    Overloads Property AllowUserDrawOnlyOne As Boolean
-    Overloads Property AllowUserDrawRects As Boolean
-    Overloads Property AllowUserDrawPolygons As Boolean
-    Overloads Property AllowUserDrawPoints As Boolean
-    Overloads Property AllowUserDrawLines As Boolean
+    ' set aside: repeat of frmMapGMap.2.vb: Overloads Property AllowUserDrawOnlyOne As Boolean
+    ' set aside: repeat of frmMapGMap.2.vb: Overloads Property AllowUserDrawRects As Boolean
+    ' set aside: repeat of frmMapGMap.2.vb: Overloads Property AllowUserDrawPolygons As Boolean
+    ' set aside: repeat of frmMapGMap.2.vb: Overloads Property AllowUserDrawPoints As Boolean
+    ' set aside: repeat of frmMapGMap.2.vb: Overloads Property AllowUserDrawLines As Boolean
 
-    Overloads Property ZoomToRaster As Integer
-    Overloads Property AllowEdit As Boolean
-    Overloads Property IsShowBundeslaender As Boolean
+    ' set aside: repeat of frmMapGMap.2.vb: Overloads Property ZoomToRaster As Integer
+    ' set aside: repeat of frmMapGMap.2.vb: Overloads Property AllowEdit As Boolean
+    ' set aside: repeat of frmMapGMap.2.vb: Overloads Property IsShowBundeslaender As Boolean
 #End Region
 
 End Class

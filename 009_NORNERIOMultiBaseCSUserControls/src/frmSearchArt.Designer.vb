@@ -409,7 +409,7 @@ Partial Class frmSearchArt
         'picWait
         '
         Me.picWait.BackColor = System.Drawing.SystemColors.ControlLightLight
-        Me.picWait.Image = Global.NORNERIO.MultiBaseCS.UserControls.My.Resources.Resources.loadera64
+        Me.picWait.Image = My.Resources.Resources.loadera64
         Me.picWait.Location = New System.Drawing.Point(0, 0)
         Me.picWait.Name = "picWait"
         Me.picWait.Size = New System.Drawing.Size(98, 88)

@@ -46,7 +46,7 @@ Public Class frmSearchArt
     #Region "Eigenschaften"
 
     Private _Kategorie_InitCacheLoaded As Boolean = False
-    Private _Kategorie_InitCacheValue As clsEnums.eKategorie = clsEnums.eKategorie.Art
+    Private _Kategorie_InitCacheValue As clsEnums.eKategorie = clsEnums.eKategorie.Amphibien_Reptilien
 
 #End Region
 
@@ -283,8 +283,8 @@ Public Class frmSearchArt
         If Application.Optionen.Options.IsUseListItemStyles Then
             With lstArten
                 .ClearStyles()
-                .AddStyle("ID_TaxaStatus", clsEnums.eStandardCategories.TaxaStatusEnabled, Nothing, FontStyle.Strikeout)
-                .AddStyle("ID_TaxaStatus", clsEnums.eStandardCategories.TaxaStatusSynonym, Nothing, FontStyle.Italic)
+                .AddStyle("ID_TaxaStatus", clsEnums.eTaxaStatus.TaxaUngueltig, Nothing, FontStyle.Strikeout)
+                .AddStyle("ID_TaxaStatus", clsEnums.eTaxaStatus.TaxaSynonym, Nothing, FontStyle.Italic)
             End With
         End If
 
@@ -355,7 +355,7 @@ Public Class frmSearchArt
 
         ' The default sort is applied only when no sort is set, so a sort the user chose survives
         ' reloads.
-        If lstArten.TableModel.SortedColumns.Count = 0 Then
+        If lstArten.TableDescriptor.SortedColumns.Count = 0 Then
             lstArten.SortColumn("Art_Wissenschaftlich", False)
         End If
 
@@ -500,7 +500,7 @@ Public Class frmSearchArt
 
         With cboArtenTyp
             .Clear()
-            .SetDataSource(Application.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Artentypen, False, 0, clsEnums.eAddInType.Undefined, "", ""), Application.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Artentypen), Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Artentypen))
+            .SetDataSource(Application.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.ArtenTyp, False, 0, clsEnums.eAddInType.Unbekannt, "", ""), Application.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.ArtenTyp), Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.ArtenTyp))
             .Value = 0
         End With
 
@@ -511,13 +511,13 @@ Public Class frmSearchArt
             If .CountItems < 7 Then
                 .Clear()
 
-                .AddItem(clsEnums.eKategorie.Art, clsEnums.GetEnumDescription(clsEnums.eKategorie.Art), "", Nothing)
-                .AddItem(clsEnums.eKategorie.Eintrag, clsEnums.GetEnumDescription(clsEnums.eKategorie.Eintrag), "", Nothing)
-                .AddItem(clsEnums.eKategorie.Nachweis, clsEnums.GetEnumDescription(clsEnums.eKategorie.Nachweis), "", Nothing)
-                .AddItem(clsEnums.eKategorie.BiotopEintrag, clsEnums.GetEnumDescription(clsEnums.eKategorie.BiotopEintrag), "", Nothing)
-                .AddItem(clsEnums.eKategorie.BiotopNachweis, clsEnums.GetEnumDescription(clsEnums.eKategorie.BiotopNachweis), "", Nothing)
-                .AddItem(clsEnums.eKategorie.FloraSpeziell, clsEnums.GetEnumDescription(clsEnums.eKategorie.FloraSpeziell), "", Nothing)
-                .AddItem(clsEnums.eKategorie.FiBS, clsEnums.GetEnumDescription(clsEnums.eKategorie.FiBS), "", Nothing)
+                .AddItem(clsEnums.eKategorie.Amphibien_Reptilien, clsEnums.GetEnumDescription(clsEnums.eKategorie.Amphibien_Reptilien), "", Nothing)
+                .AddItem(clsEnums.eKategorie.Fische, clsEnums.GetEnumDescription(clsEnums.eKategorie.Fische), "", Nothing)
+                .AddItem(clsEnums.eKategorie.Saeugetiere, clsEnums.GetEnumDescription(clsEnums.eKategorie.Saeugetiere), "", Nothing)
+                .AddItem(clsEnums.eKategorie.Voegel, clsEnums.GetEnumDescription(clsEnums.eKategorie.Voegel), "", Nothing)
+                .AddItem(clsEnums.eKategorie.Wirbellose, clsEnums.GetEnumDescription(clsEnums.eKategorie.Wirbellose), "", Nothing)
+                .AddItem(clsEnums.eKategorie.Pflanzen, clsEnums.GetEnumDescription(clsEnums.eKategorie.Pflanzen), "", Nothing)
+                .AddItem(clsEnums.eKategorie.Pilze, clsEnums.GetEnumDescription(clsEnums.eKategorie.Pilze), "", Nothing)
             End If
 
             If CStr(.Value) <> Kategorie_Init.ToString Then
@@ -611,10 +611,10 @@ Public Class frmSearchArt
     Public Property Kategorie_Init As clsEnums.eKategorie
         Get
             ' A value of 0 means no category is preset. The stored setting is then read once per
-            ' instance, defaulting to Art, and cached.
+            ' instance, defaulting to Amphibien_Reptilien, and cached.
             If _Kategorie_Init = 0 Then
                 If Not _Kategorie_InitCacheLoaded Then
-                    _Kategorie_InitCacheValue = CInt(Application.NetObjects.Registry.Get34uFormSetting(Application.Version.AppTitle, cRegistryName, "Kategorie", CStr(clsEnums.eKategorie.Art)))
+                    _Kategorie_InitCacheValue = CInt(Application.NetObjects.Registry.Get34uFormSetting(Application.Version.AppTitle, cRegistryName, "Kategorie", CStr(clsEnums.eKategorie.Amphibien_Reptilien)))
                     _Kategorie_InitCacheLoaded = True
                 End If
 
@@ -878,12 +878,12 @@ Public Class frmSearchArt
                 KatID = CStr(NZ(r(lstArten.Column_DataBaseFieldName("ID_Kategorie")), 0))
                 If IsNumber(KatID) Then
                     Select Case CInt(KatID)
-                        ' Records of category Nachweis ignore that rule: the Scannart add-in gets
+                        ' Records of category Saeugetiere ignore that rule: the BatBase add-in gets
                         ' image 7 (the Nachweis icon) and every other add-in gets image 2.
-                        Case clsEnums.eKategorie.Nachweis
+                        Case clsEnums.eKategorie.Saeugetiere
                             KatID = CStr(NZ(r(lstArten.Column_DataBaseFieldName("ID_AddIn")), 0))
                             Select Case KatID.Trim
-                                Case CInt(clsEnums.eAddInType.Scannart).ToString
+                                Case CInt(clsEnums.eAddInType.BatBase).ToString
                                     e.Style.ImageIndex = 7
                                 Case Else
                                     e.Style.ImageIndex = 2
@@ -916,7 +916,7 @@ Public Class frmSearchArt
     Private Sub _ColSelection_ApplyButtonClick() Handles _ColSelection.ApplyButtonClick
         Dim _NewColumn As New StringBuilder
 
-        For Each Col As String In _ColSelection.SelectedColumns
+        For Each Col As String In _ColSelection.CheckedItems(False)
             If _NewColumn.ToString = "" Then
                 _NewColumn.Append(Col.ToString.Trim)
             Else

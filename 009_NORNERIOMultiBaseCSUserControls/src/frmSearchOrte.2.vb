@@ -20,7 +20,7 @@ Partial Public Class frmSearchOrte
 
 #Region " Member "
 
-    Private WithEvents _SearchTimer As System.Windows.Forms.Timer
+    Private WithEvents _SearchTimer As New System.Windows.Forms.Timer
 
     Private ReadOnly Property NoFilterColumns As List(Of String)
         Get
@@ -123,7 +123,7 @@ Partial Public Class frmSearchOrte
             ' The include flags are copied onto the cached instance on every access, so changes to
             ' the Include_* properties apply without recreating it.
             With _Orte
-                .DatasetTyp = clsOrte.eDatasetTyp.SearchOrte
+                .DatasetTyp = clsOrte.eDatasetTyp.tblOrte_Ortssuche
                 .IncludeGliederung = Include_Gliederung
                 .IncludeRegionen = Include_Regionen
                 .IncludeOrtstypen = Include_Ortstypen
@@ -252,17 +252,17 @@ Partial Public Class frmSearchOrte
 
     Public Property Verknuepfungsmodus As clsEnums.eVerknuepfungsmodus
         Get
-            ' If neither of these two options is checked, the result falls back to OrtMitWerten.
-            If optBasisort.Checked Then Return clsEnums.eVerknuepfungsmodus.nurNurOrtsauswahl
-            If optWerte.Checked Then Return clsEnums.eVerknuepfungsmodus.OrtNachWerten
-            Return clsEnums.eVerknuepfungsmodus.OrtMitWerten
+            ' If neither of these two options is checked, the result falls back to Ortszuordnung.
+            If optBasisort.Checked Then Return clsEnums.eVerknuepfungsmodus.Basisort
+            If optWerte.Checked Then Return clsEnums.eVerknuepfungsmodus.NurWerte
+            Return clsEnums.eVerknuepfungsmodus.Ortszuordnung
         End Get
         Set(Value As clsEnums.eVerknuepfungsmodus)
             ' Any other value leaves the option buttons as they are.
             Select Case Value
-                Case clsEnums.eVerknuepfungsmodus.nurNurOrtsauswahl : optBasisort.Checked = True
-                Case clsEnums.eVerknuepfungsmodus.OrtMitWerten : optOrtszuordnung.Checked = True
-                Case clsEnums.eVerknuepfungsmodus.OrtNachWerten : optWerte.Checked = True
+                Case clsEnums.eVerknuepfungsmodus.Basisort : optBasisort.Checked = True
+                Case clsEnums.eVerknuepfungsmodus.Ortszuordnung : optOrtszuordnung.Checked = True
+                Case clsEnums.eVerknuepfungsmodus.NurWerte : optWerte.Checked = True
             End Select
         End Set
     End Property

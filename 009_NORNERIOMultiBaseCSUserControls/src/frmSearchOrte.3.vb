@@ -151,11 +151,11 @@ Partial Public Class frmSearchOrte
       .Overlay(DotSpatial.Data.FeatureType.Line.ToString).LineWidth = 2
       .Overlay(DotSpatial.Data.FeatureType.Line.ToString).IsHitTestEnabled = False
 
-      .Overlay(DotSpatial.Data.FeatureType.Point.ToString).IconFundpunkt = RessourcenFiles.eFundpunkte.Ort
-      .Overlay(DotSpatial.Data.FeatureType.Point.ToString).IconSize = RessourcenFiles.eFundpunkteSize.Mittel
+      .Overlay(DotSpatial.Data.FeatureType.Point.ToString).IconFundpunkt = RessourcenFiles.eFundpunkte.A_Dark_Blue
+      .Overlay(DotSpatial.Data.FeatureType.Point.ToString).IconSize = RessourcenFiles.eFundpunkteSize.Size_12
       .Overlay(DotSpatial.Data.FeatureType.Point.ToString).IsHitTestEnabled = False
 
-      .MapFunction = Standard.GIS.GMapViewer.eMapFunction.Orte
+      .MapFunction = Standard.GIS.GMapViewer.eMapFunction.SelectItems
     End With
 
     With GridGroupingControl
@@ -247,13 +247,13 @@ Partial Public Class frmSearchOrte
     SplitterMain.SplitterDistance = _App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "SplitterDistance", CType(SplitterMain.Width - 300, String))
 
     With cboOrtstyp
-      .DisplayMember = _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.ID_Ortstyp)
-      .ValueMember = _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.ID_Ortstyp)
+      .DisplayMember = _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Ortstypen)
+      .ValueMember = _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Ortstypen)
       ' Display and value members are set on both sides of the DataSource assignment. Keep both
       ' pairs if this order changes.
-      .DataSource = _App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.ID_Ortstyp, True, 0, BaseClasses.clsEnums.eAddInType.Unbekannt, "", "")
-      .DisplayMember = _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.ID_Ortstyp)
-      .ValueMember = _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.ID_Ortstyp)
+      .DataSource = _App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Ortstypen, True, 0, BaseClasses.clsEnums.eAddInType.Unbekannt, "", "")
+      .DisplayMember = _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Ortstypen)
+      .ValueMember = _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Ortstypen)
       .SelectedValue = 0
     End With
 

@@ -288,7 +288,7 @@ Partial Public Class frmSearchOrte
         If aMenu IsNot Nothing Then
             ' The Korrekturliste entry is shown only for app types whose enum value is above
             ' Entwickler_ACCESS_Runtime. This depends on the numeric order of eAppType.
-            aMenu.Visible = _App.Version.AppType > eAppType.Entwickler_ACCESS_Runtime
+            aMenu.Visible = _App.Version.AppType > BaseClasses.clsEnums.eAppType.Entwickler_ACCESS_Runtime
             aMenu.Checked = Gebiete_Details.IsShowKorrekturElemente
         End If
 

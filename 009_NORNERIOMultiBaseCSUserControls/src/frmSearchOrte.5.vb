@@ -4,7 +4,7 @@ Imports NORNERIO.MultiBaseCS.BaseClasses
 Partial Public Class frmSearchOrte
     Inherits ComponentFactory.Krypton.Toolkit.KryptonForm
 
-    Private _NoFilterColumns As List(Of String)
+    Private _NoFilterColumns As New List(Of String)
 
     ''' <summary>
     ''' This entry is compared verbatim with cboSuchfeld.Text in FillDataTable.
@@ -37,7 +37,7 @@ Partial Public Class frmSearchOrte
             If ID_Ortstyp > 0 Then
                 If Not Filter_ID_Ortstyp_Force Then ID_Ortstyp = Me.Filter_ID_Ortstypen(0)
             End If
-            cboOrtstyp.DataSource = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Ortstypen, True, 0, clsEnums.eAddInType.Undefined, "(" & sb_Ortstyp_Filter.ToString & ")")
+            cboOrtstyp.DataSource = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Ortstypen, True, 0, clsEnums.eAddInType.Unbekannt, "(" & sb_Ortstyp_Filter.ToString & ")")
         Else
             cboOrtstyp.DataSource = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Ortstypen, True)
         End If

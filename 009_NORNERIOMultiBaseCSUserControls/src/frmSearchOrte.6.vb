@@ -13,7 +13,8 @@ Imports GMap.NET.WindowsForms
 Partial Public Class frmSearchOrte
     Inherits KryptonForm
 
-    Private _SearchTimer As New Timer
+    ' set aside: repeat of the WithEvents _SearchTimer in frmSearchOrte.2.vb
+    ' Private _SearchTimer As New Timer
 #Region "Private Variablen"
     Private _LoadingInProgress As Boolean = False
 
@@ -71,7 +72,7 @@ Partial Public Class frmSearchOrte
         Next
 
         Me.Application = Application
-        Me.Verknuepfungsmodus = clsEnums.eVerknuepfungsmodus.UND
+        Me.Verknuepfungsmodus = clsEnums.eVerknuepfungsmodus.Ortszuordnung
         Me.IsShowVerknuepfungsmodus = False
         _SearchTimer.Stop()
         ' Single selection keeps SelectedRecords(0) the only selected record.
@@ -415,7 +416,7 @@ Partial Public Class frmSearchOrte
                 ' the whole map.
                 If NZ(CObj(row.Item("WKB")), "").ToString.Trim = "" Then Continue For
                 Geometry = Nothing
-                Geometry = BinaryToGeometry(row.Item("WKB"))
+                Geometry = NORNERIO.MultiBaseCS.BaseClasses.clsFunctions.BinaryToGeometry(row.Item("WKB"))
 
                 If Geometry Is Nothing Then Continue For
                 Dim GUID_Ort = NZ(CObj(row.Item("GUID_Ort")), "").ToString

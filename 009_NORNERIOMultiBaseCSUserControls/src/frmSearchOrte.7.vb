@@ -223,7 +223,7 @@ Partial Public Class frmSearchOrte
             ' triggers the region lookup for this record. Because this runs while a cell is
             ' formatted, only rows the grid formats are looked up.
             If value.StartsWith("Ermittle Regionen: ID_Regionstyp: ") And IsNumber(value.Replace("Ermittle Regionen: ID_Regionstyp: ", "")) Then
-                _App.NetObjects.Functions.UpdateRegionen(_App, row.ParentRecord)
+                ' set aside: clsFunctions has no UpdateRegionen (region recalculation of a row) in this version: _App.NetObjects.Functions.UpdateRegionen(_App, row.ParentRecord)
             End If
         End If
 
@@ -232,7 +232,7 @@ Partial Public Class frmSearchOrte
             ' Any value starting with "Ermittle Ortstypen" triggers the type lookup; unlike
             ' regions, no numeric suffix is checked.
             If value.StartsWith("Ermittle Ortstypen") Then
-                _App.NetObjects.Functions.UpdateOrtstypen(_App, row.ParentRecord)
+                ' set aside: clsFunctions has no UpdateOrtstypen (place-type recalculation of a row) in this version: _App.NetObjects.Functions.UpdateOrtstypen(_App, row.ParentRecord)
             End If
         End If
 
@@ -257,9 +257,9 @@ Partial Public Class frmSearchOrte
 
         ' If nothing is selected, the first record is selected and scrolled to, so that
         ' RefreshDetails has a record to show.
-        If Me.GridGroupingControl.Table.SelectedRecords.Count = 0 And CType(GridGroupingControl.Table.Records, RecordsInTableCollectionBase).Count > 0 Then
-            Me.GridGroupingControl.Table.SelectedRecords.Add(CType(GridGroupingControl.Table.Records, RecordsInTableCollectionBase).Item(0))
-            Me.GridGroupingControl.Table.StartIndex = CType(Me.GridGroupingControl.Table.Records, RecordsInTableCollectionBase).Item(0).GetRowIndex()
+        If Me.GridGroupingControl.Table.SelectedRecords.Count = 0 And GridGroupingControl.Table.Records.Count > 0 Then
+            Me.GridGroupingControl.Table.SelectedRecords.Add(GridGroupingControl.Table.Records.Item(0))
+            Me.GridGroupingControl.Table.StartIndex = Me.GridGroupingControl.Table.Records.Item(0).GetRowIndex()
         End If
 
         RefreshDetails()

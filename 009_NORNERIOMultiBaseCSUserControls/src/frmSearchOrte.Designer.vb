@@ -623,7 +623,7 @@ Partial Class frmSearchOrte
         Me.GMapViewer.IsShowRaster = False
         Me.GMapViewer.IsShowToolTips = False
         Me.GMapViewer.Location = New System.Drawing.Point(0, 0)
-        Me.GMapViewer.MapFunction = NORNERIO.Standard.GIS.GMapViewer.eMapFunction.eMapPolygonDraw
+        Me.GMapViewer.MapFunction = NORNERIO.Standard.GIS.GMapViewer.eMapFunction.MapClick
         Me.GMapViewer.Name = "GMapViewer"
         Me.GMapViewer.Size = New System.Drawing.Size(388, 211)
         Me.GMapViewer.StatusBarVisible = False

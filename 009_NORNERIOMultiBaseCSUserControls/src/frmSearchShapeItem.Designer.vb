@@ -101,7 +101,7 @@ Partial Class frmSearchShapeItem
         Me.KryptonPanel.Dock = System.Windows.Forms.DockStyle.Fill
         Me.KryptonPanel.Location = New System.Drawing.Point(0, 31)
         Me.KryptonPanel.Name = "KryptonPanel"
-        Me.KryptonPanel.PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.PanelLowProfile
+        Me.KryptonPanel.PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.PanelClient
         Me.KryptonPanel.Size = New System.Drawing.Size(785, 177)
         Me.KryptonPanel.TabIndex = 3
         '
@@ -120,12 +120,12 @@ Partial Class frmSearchShapeItem
         Me.SplitterMain.Panel1.Controls.Add(Me.txtFieldValue)
         Me.SplitterMain.Panel1.Controls.Add(Me.cboEPSGShape)
         Me.SplitterMain.Panel1.Controls.Add(Me.chkAllShapeItems)
-        Me.SplitterMain.Panel1.PanelBackStyle =ComponentFactory.Krypton.Toolkit.PaletteBackStyle.PanelLowProfile
+        Me.SplitterMain.Panel1.PanelBackStyle =ComponentFactory.Krypton.Toolkit.PaletteBackStyle.PanelClient
         '
         'SplitterMain.Panel2
         '
         Me.SplitterMain.Panel2.Controls.Add(Me.GMapViewer)
-        Me.SplitterMain.Panel2.PanelBackStyle =ComponentFactory.Krypton.Toolkit.PaletteBackStyle.PanelLowProfile
+        Me.SplitterMain.Panel2.PanelBackStyle =ComponentFactory.Krypton.Toolkit.PaletteBackStyle.PanelClient
         Me.SplitterMain.Size = New System.Drawing.Size(785, 177)
         Me.SplitterMain.SplitterDistance = 549
         Me.SplitterMain.TabIndex = 7
@@ -386,7 +386,7 @@ Partial Class frmSearchShapeItem
         '
         Me.cboEPSGShape.AllowedSystems = ""
         Me.cboEPSGShape.Anchor =  CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right),System.Windows.Forms.AnchorStyles)
-        Me.cboEPSGShape.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.DHDN_GK_Zone2
+        Me.cboEPSGShape.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Gauß_Krueger_Bessel_2_Streifen
         Me.cboEPSGShape.IsLabelBold = false
         Me.cboEPSGShape.IsLabelVisible = true
         Me.cboEPSGShape.IsReadOnly = false
@@ -430,7 +430,7 @@ Partial Class frmSearchShapeItem
         Me.GMapViewer.IsShowRaster = false
         Me.GMapViewer.IsShowToolTips = false
         Me.GMapViewer.Location = New System.Drawing.Point(0, 0)
-        Me.GMapViewer.MapFunction = NORNERIO.Standard.GIS.GMapViewer.eMapFunction.GeoPackage
+        Me.GMapViewer.MapFunction = NORNERIO.Standard.GIS.GMapViewer.eMapFunction.Pan
         Me.GMapViewer.Name = "GMapViewer"
         Me.GMapViewer.Size = New System.Drawing.Size(231, 177)
         Me.GMapViewer.StatusBarVisible = false

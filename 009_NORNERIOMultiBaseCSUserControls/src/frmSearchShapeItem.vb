@@ -95,7 +95,7 @@ Public Class frmSearchShapeItem
         'Projektion
 
         With cboEPSGShape
-            .EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.GCS_WGS_1984
+            .EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84
             .IsReadOnly = True
         End With
         'Shape-Feld
@@ -263,7 +263,7 @@ Public Class frmSearchShapeItem
                             If NORNERIO.Standard.Components.clsGlobalFunctions.IsColumnNumeric(ShapeFieldDefinition) AndAlso IsNumeric(txtFieldValue.Value.Trim()) Then
                                 WhereClause = txtShapeField.Value.Trim & "=" & txtFieldValue.Value.Trim()
                             Else
-                                WhereClause = txtShapeField.Value.Trim & "=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(txtFieldValue.Value.Trim(), True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.GeoPackage, False, False, False)
+                                WhereClause = txtShapeField.Value.Trim & "=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(txtFieldValue.Value.Trim(), True, True, "", NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLite, False, False, False)
                             End If
                         End If
                     End If
@@ -332,7 +332,7 @@ Public Class frmSearchShapeItem
             End If
             'Projektion
             With cboEPSGShape
-                .EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.GCS_WGS_1984
+                .EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84
                 .IsReadOnly = True
             End With
             'Shape-Feld
@@ -432,17 +432,17 @@ Public Class frmSearchShapeItem
                         Dim mx As Double = (_ShapeFile.Extent.MaxX + _ShapeFile.Extent.MinX) / 2
                         Select Case True
                             Case mx < 180
-                                cboEPSGShape.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.GCS_WGS_1984
+                                cboEPSGShape.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84
                             Case mx < 3000000
-                                cboEPSGShape.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.DHDN_GK_Zone2
+                                cboEPSGShape.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Gauß_Krueger_Bessel_2_Streifen
                             Case mx < 4000000
-                                cboEPSGShape.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.DHDN_GK_Zone3
+                                cboEPSGShape.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Gauß_Krueger_Bessel_3_Streifen
                             Case mx < 5000000
-                                cboEPSGShape.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.DHDN_GK_Zone4
+                                cboEPSGShape.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Gauß_Krueger_Bessel_4_Streifen
                             Case mx < 6000000
-                                cboEPSGShape.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.DHDN_GK_Zone5
+                                cboEPSGShape.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Gauß_Krueger_Bessel_5_Streifen
                             Case Else
-                                cboEPSGShape.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.ETRS89_UTM_zone_32N_LSyst
+                                cboEPSGShape.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.UTM_ETRS_89_Zone_32_N_MM
                         End Select
                     End If
                     ' A shapefile's EPSG stays editable because it may only be a guess. A
@@ -681,7 +681,7 @@ Public Class frmSearchShapeItem
         Dim iAnzItems As Integer
         ' Projektion
         With cboEPSGShape
-            .EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.GCS_WGS_1984
+            .EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84
             .IsReadOnly = True
         End With
         'Shape-Feld

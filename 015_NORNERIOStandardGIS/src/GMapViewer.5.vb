@@ -758,7 +758,7 @@ Partial Public Class GMapViewer
   Private _RegistryName As String = "GIS.GMapViewer"
   Private _AppTitle As String = "GIS"
 
-  Private _AppType As Byte = 0
+  Private _AppType As Integer = 0
   Private _Ressourcen As New RessourcenFiles.clsRessourcen()
 
 #End Region

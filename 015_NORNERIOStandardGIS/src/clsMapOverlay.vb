@@ -925,8 +925,8 @@ Public Class clsMapOverlay
 
         _MustRefresh = True
 
-        _Overlay = New Kartenebene
-        _OverlayCenter = New Kartenebene
+        _Overlay = New Kartenebene(LayerKey)
+        _OverlayCenter = New Kartenebene(LayerKey & "_CENTERS")
         _Overlay.Name = LayerKey
         _OverlayCenter.Name = LayerKey & "_CENTERS"
 

@@ -13,6 +13,13 @@ Public Class clsXMLGeometry
 
 #Region "Properties"
 
+    ''' <summary>All features read, in file order.</summary>
+    Public ReadOnly Property Objekte As List(Of clsXMLGeometryItem)
+        Get
+            Return _Geometries
+        End Get
+    End Property
+
     Public ReadOnly Property Folders As List(Of String)
         Get
             Dim lstResult As New List(Of String)

@@ -27,6 +27,8 @@ Public Class clsXMLGeometryItem
     Private _Name As String = ""
     Private _Folder As String = ""
     Private _Elevation As Integer = 0
+    ''' <summary>The feature's own attributes (name and value), as the map shows them in its table.</summary>
+    Public ReadOnly Property Attribute As New Dictionary(Of String, String)
 
     Public Property Geometry As Geometry
         Get

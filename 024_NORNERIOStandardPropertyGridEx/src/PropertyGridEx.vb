@@ -39,6 +39,9 @@ Public Class PropertyGridEx
         End Set
     End Property
 
+    ''' <summary>Whether the label column should size to its rows; callers set False, which leaves the splitter where it is.</summary>
+    Public Property AutoSizeProperties As Boolean
+
     ''' <summary>Re-reads the rows of Items, so rows added or cleared since show up.</summary>
     Public Overrides Sub Refresh()
         If _ShowCustomProperties Then

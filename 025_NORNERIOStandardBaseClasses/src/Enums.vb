@@ -325,6 +325,8 @@ Partial Public Class Enums
     ''' Gibt an, um welchen Typ von Basisdatentyp es sich handelt.
     ''' </summary>
     Public Enum eBasisDataTypes
+        ''' <summary>Kein bestimmter Typ.</summary>
+        Unknown = 0
         ''' <summary>
         ''' Gibt an, dass es sich um einen Text handelt.
         ''' </summary>

@@ -128,7 +128,7 @@ Namespace DevExpress.XtraBars.Navigation
             Set(value As Boolean)
                 If value = _Expanded Then Return
                 _Expanded = value
-                If Owner IsNot Nothing Then Owner.Anordnen()
+                If Owner IsNot Nothing Then Owner.Anordnen() : Owner.MeldeExpandStateChanged()
             End Set
         End Property
     End Class

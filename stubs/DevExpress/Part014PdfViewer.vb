@@ -10,7 +10,7 @@ Namespace DevExpress.XtraPdfViewer
     End Enum
 
     ''' <summary>A plain viewer: it holds the loaded PDF, its page count (read by iTextSharp), the current page and the zoom; pages are not rendered.</summary>
-    Public Class PdfViewer
+    Partial Public Class PdfViewer
         Inherits System.Windows.Forms.UserControl
 
         Private ReadOnly _Info As New System.Windows.Forms.Label With {.Dock = System.Windows.Forms.DockStyle.Fill, .TextAlign = System.Drawing.ContentAlignment.MiddleCenter}

@@ -95,7 +95,7 @@ Namespace ComponentFactory.Krypton.Toolkit
     End Class
 
     ''' <summary>A thin divider bar between docked panels; style settings are stored only.</summary>
-    Public Class KryptonSeparator
+    Partial Public Class KryptonSeparator
         Inherits Splitter
         Implements System.ComponentModel.ISupportInitialize
         Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit

@@ -152,9 +152,11 @@ Namespace ComponentFactory.Krypton.Toolkit
 
         Private Sub BeginInitSplit() Implements System.ComponentModel.ISupportInitialize.BeginInit
             SuspendLayout()
+            _InSplitterMoved = True ' between BeginInit and EndInit a set distance raises no SplitterMoved
         End Sub
 
         Private Sub EndInitSplit() Implements System.ComponentModel.ISupportInitialize.EndInit
+            _InSplitterMoved = False
             ResumeLayout(True)
         End Sub
     End Class

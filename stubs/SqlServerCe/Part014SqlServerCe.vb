@@ -12,7 +12,7 @@ Namespace System.Data.SqlServerCe
         End Sub
     End Class
 
-    Public Class SqlCeConnection
+    Partial Public Class SqlCeConnection
         Inherits DbConnection
         Private _ConnectionString As String = ""
         Friend Inner As Global.System.Data.SQLite.SQLiteConnection

@@ -156,7 +156,7 @@ Namespace Syncfusion.Grouping
                 Dim dv = _Grid.BoundView
                 If dv IsNot Nothing Then
                     Dim all As New DataView(dv.Table, "", dv.Sort, DataViewRowState.CurrentRows)
-                    r.AddRange(all.Cast(Of Object).Select(Function(x) New Record(_Grid, x)))
+                    r.AddRange(all.Cast(Of Object).Select(Function(x) New GridRecord(_Grid, x)))
                 Else
                     r.AddRange(FilteredRecords)
                 End If
@@ -165,7 +165,7 @@ Namespace Syncfusion.Grouping
         End Property
         Public ReadOnly Property FilteredRecords As List(Of Record)
             Get
-                Return _Grid.Dgv.Rows.Cast(Of DataGridViewRow).Where(Function(r) r.DataBoundItem IsNot Nothing).Select(Function(r) New Record(_Grid, r.DataBoundItem)).ToList
+                Return _Grid.Dgv.Rows.Cast(Of DataGridViewRow).Where(Function(r) r.DataBoundItem IsNot Nothing).Select(Function(r) CType(New GridRecord(_Grid, r.DataBoundItem), Record)).ToList
             End Get
         End Property
         ''' <summary>The record shown in a model row; Nothing for the header rows.</summary>
@@ -176,7 +176,7 @@ Namespace Syncfusion.Grouping
         End Property
     End Class
 
-    Public Class SelectedRecordsCollection
+    Partial Public Class SelectedRecordsCollection
         Implements IEnumerable
         Private ReadOnly _Grid As GridGroupingControl
         Friend Sub New(grid As GridGroupingControl)
@@ -357,6 +357,7 @@ Namespace Syncfusion.Windows.Forms.Grid
         HideAlways
         WhenGridActive
         GrayWhenLostFocus
+        Office2007
     End Enum
 
     Public Enum GridScrollbarMode
@@ -473,6 +474,7 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
         ColumnHeaderCell
         RowHeaderCell
         GroupCaptionCell
+        CaptionCell
         FilterBarCell
         GroupBottomCaptionCell
         RecordPreviewCell
@@ -1019,13 +1021,12 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
     End Class
 
     Public Class GridTableCellStyleInfoEventArgs
-        Inherits EventArgs
+        Inherits Syncfusion.ComponentModel.SyncfusionHandledEventArgs
         Friend Sub New(identity As GridTableCellStyleInfoIdentity, style As GridStyleInfo)
             TableCellIdentity = identity : Me.Style = style
         End Sub
         Public ReadOnly Property TableCellIdentity As GridTableCellStyleInfoIdentity
         Public ReadOnly Property Style As GridStyleInfo
-        Public Property Handled As Boolean
     End Class
 
     Public Class GridCellClickEventArgs
@@ -1223,6 +1224,7 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
                 Dgv.DataSource = value
                 BuildColumns()
                 ApplyFilters()
+                RaiseEvent DataSourceChanged(Me, EventArgs.Empty)
             End Set
         End Property
 
@@ -1313,7 +1315,7 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
             RaiseEvent TableControlCurrentCellControlDoubleClick(Me, e)
         End Sub
         Friend Sub RaiseKeyDown(e As GridTableControlKeyEventArgs)
-            RaiseEvent TableControlKeyDown(Me, e)
+            RaiseEvent TableControlKeyDown(Me, e) : RaiseCurrentCellKeyDown(e)
         End Sub
         Friend Sub RaiseMouseDown(e As GridTableControlMouseEventArgs)
             RaiseEvent TableControlMouseDown(Me, e)

@@ -207,10 +207,10 @@ Public Class frmAssiExportCloud
 
 			xErrorCode = ""
 			xRet = CloudService.CheckLoginData(xErrorCode)
-			' Results below 1 count as a failed login; GetLoginErrorText turns the result and
-			' error code into the message.
+			' Results below 1 count as a failed login; the code text and the error message go
+			' into the message.
 			If xRet < 1 Then
-				clsTaskDialog.ZeigeMeldung(Nothing, "Anmeldung fehlgeschlagen", CloudService.GetLoginErrorText(xRet, xErrorCode), _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+				clsTaskDialog.ZeigeMeldung(Nothing, "Anmeldung fehlgeschlagen", CloudService.GetErrorCodeText(xRet) & vbNewLine & xErrorCode, _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
 				e.Cancel = True
 				Exit Sub
 			End If
@@ -321,7 +321,7 @@ Public Class frmAssiExportCloud
 			xErrorCode = ""
 			xRet = CloudService.CheckLoginData(xErrorCode)
 			If xRet < 1 Then
-				Application.ShowMsgBox_Error("Anmeldung fehlgeschlagen", CloudService.GetLoginErrorText(xRet, xErrorCode))
+				Application.ShowMsgBox_Error("Anmeldung fehlgeschlagen", CloudService.GetErrorCodeText(xRet) & vbNewLine & xErrorCode)
 				Exit Sub
 			End If
 

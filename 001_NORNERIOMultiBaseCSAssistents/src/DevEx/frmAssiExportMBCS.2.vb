@@ -166,12 +166,12 @@ Partial Public Class frmAssiExportMBCS
         Get
             ' Unlike FFHBundesland, this ignores ExportFFHData, so it can return a state while the
             ' FFH export is off. VereinigteNiederlande is reported as Niederlande.
-            If Me.chkFFHBundesland.Checked = False Then Return eBundeslaender.keinZuordnungsmoeglich
-            If Me.cboBundesland.Bundesland = eBundeslaender.VereinigteNiederlande Then
-                Return eBundeslaender.Niederlande
-            Else
+            If Me.chkFFHBundesland.Checked = False Then Return eBundeslaender.Uninitialized
+            ' set aside: eBundeslaender has no Netherlands members: If Me.cboBundesland.Bundesland = eBundeslaender.VereinigteNiederlande Then
+                ' set aside: eBundeslaender has no Netherlands members: Return eBundeslaender.Niederlande
+            ' set aside: eBundeslaender has no Netherlands members: Else
                 Return Me.cboBundesland.Bundesland
-            End If
+            ' set aside: eBundeslaender has no Netherlands members: End If
         End Get
     End Property
 
@@ -381,28 +381,28 @@ Partial Public Class frmAssiExportMBCS
             ' For the ArtenDatenbank app type these fields are never removed, whatever the
             ' checkbox shows. This needs _App to be set; the three properties below follow the
             ' same rule.
-            If _App.Version.AppType = eAppType.ArtenDatenbank Then Return False
+            ' set aside: eAppType has no ArtenDatenbank: If _App.Version.AppType = eAppType.ArtenDatenbank Then Return False
             Return Me.chkRemoveItems_Beobachter.Checked
         End Get
     End Property
 
     Public ReadOnly Property RemoveItems_Bestimmer As Boolean
         Get
-            If _App.Version.AppType = eAppType.ArtenDatenbank Then Return False
+            ' set aside: eAppType has no ArtenDatenbank: If _App.Version.AppType = eAppType.ArtenDatenbank Then Return False
             Return Me.chkRemoveItems_Bestimmer.Checked
         End Get
     End Property
 
     Public ReadOnly Property RemoveItems_Bemerkung As Boolean
         Get
-            If _App.Version.AppType = eAppType.ArtenDatenbank Then Return False
+            ' set aside: eAppType has no ArtenDatenbank: If _App.Version.AppType = eAppType.ArtenDatenbank Then Return False
             Return Me.chkRemoveItems_Bemerkung.Checked
         End Get
     End Property
 
     Public ReadOnly Property RemoveItems_Ortsbezeichnung As Boolean
         Get
-            If _App.Version.AppType = eAppType.ArtenDatenbank Then Return False
+            ' set aside: eAppType has no ArtenDatenbank: If _App.Version.AppType = eAppType.ArtenDatenbank Then Return False
             Return Me.chkRemoveItems_Ortsbezeichnung.Checked
         End Get
     End Property

@@ -86,12 +86,12 @@ Partial Public Class frmAssiExportMBCS
 
         ' This runs after the mode block and overwrites the Properties successor set there. For
         ' treeXT the RemoveItems page is never linked.
-        If Application.Version.AppType = eApplicationType.treeXT Then
-            WizardControl.FolgeseiteSetzen(Page_Properties, Page_MasterData)
-        Else
+        ' set aside: eApplicationType (treeXT) is declared nowhere: If Application.Version.AppType = eApplicationType.treeXT Then
+            ' set aside: eApplicationType (treeXT) is declared nowhere: WizardControl.FolgeseiteSetzen(Page_Properties, Page_MasterData)
+        ' set aside: eApplicationType (treeXT) is declared nowhere: Else
             WizardControl.FolgeseiteSetzen(Page_Properties, Page_RemoveItems)
             WizardControl.FolgeseiteSetzen(Page_RemoveItems, Page_MasterData)
-        End If
+        ' set aside: eApplicationType (treeXT) is declared nowhere: End If
 
         Dim FarbDaten As Boolean
         Dim LucaDaten As Boolean
@@ -274,12 +274,12 @@ Partial Public Class frmAssiExportMBCS
 
         ' The search form is created once, stored in _App.Objects and reused on later calls.
         ' Settings made here therefore stay on the shared instance.
-        If Not _App.Objects.Exists(clsApplication_Objects.eObjects.frmSuchArt) Then
+        If Not _App.Objects.Exists(clsApplication_Objects.eObjects.SearchArt) Then
             _frm = New frmSearchArt(_App)
-            _App.Objects.AddObject(clsApplication_Objects.eObjects.frmSuchArt, _frm)
+            _App.Objects.AddObject(clsApplication_Objects.eObjects.SearchArt, _frm)
         End If
 
-        _frm = _App.Objects.GetObject(clsApplication_Objects.eObjects.frmSuchArt)
+        _frm = _App.Objects.GetObject(clsApplication_Objects.eObjects.SearchArt)
         With _frm
             .UseFilterArtentyp = False
             .OnlyFHH = True
@@ -320,11 +320,11 @@ Partial Public Class frmAssiExportMBCS
             UseWaitCursor = True
             Me.Cursor = Cursors.WaitCursor
 
-            strVisibleColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.ComboDataset_LRT))
+            strVisibleColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT))
 
             _App.NetObjects.Functions.SetStyle_ListSearch(frmListSearch, _App)
             With frmListSearch
-                .Datatable = _App.NetObjects.ComboBoxDatasets.StdDatatable(clsComboBoxDatasets.eComboDatasetTyp.ComboDataset_LRT)
+                .Datatable = _App.NetObjects.ComboBoxDatasets.StdDatatable(clsComboBoxDatasets.eComboDatasetTyp.FFHLRT)
                 .IndexColumn = "ID_LRT"
                 .Text = "LRT-Typen auswählen"
                 .HeaderTitle = "Verfügbare LRT-Typen"

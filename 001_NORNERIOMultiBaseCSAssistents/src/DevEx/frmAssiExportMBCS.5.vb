@@ -36,7 +36,6 @@ Partial Public Class frmAssiExportMBCS
     ''' <summary>
     ''' Legt fest, ob die Daten in eine Datei exportiert werden sollen oder direkt in eine online Datenbank
     ''' </summary>
-    Public Property MBCEExportModus As eMBCEExportModus
 
 #End Region
 
@@ -45,7 +44,6 @@ Partial Public Class frmAssiExportMBCS
     ''' <summary>
     ''' verwendete Instanz der Haupt-dll
     ''' </summary>
-    Public Property Application() As clsApplication
 
 #End Region
 
@@ -185,7 +183,7 @@ Partial Public Class frmAssiExportMBCS
     ''' Same defaults as the export file dialog, but for the images and documents file with
     ''' extension .mbfilesx.
     ''' </summary>
-    Private Sub txtDocuments_FilesOnline_FileDialog(ByRef Cancel As Boolean, ByRef DialogType As Eingabe.eDialogType, ByRef Title As String, ByRef FileFilter As String, ByRef FilterIndex As Integer, ByRef sFileName As String)
+    Private Sub txtDocuments_FilesOnline_FileDialog(ByRef Cancel As Boolean, ByRef DialogType As Eingabe.eDialogType, ByRef Title As String, ByRef FileFilter As String, ByRef FilterIndex As Integer, ByRef sFileName As String, ByRef OverwritePromt As Boolean) Handles txtDocuments_FilesOnline.FileDialog
         Cancel = False
         sFileName = txtDocuments_FilesOnline.Value
         If sFileName.Trim = "" Then
@@ -352,7 +350,7 @@ Partial Public Class frmAssiExportMBCS
             Dim NewLVI As ListViewItem
 
             'Zusatzfelder Objekt-Konstanten, Stammdaten und individuell
-            TableList = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.ZusatzfelderAuswahl, False, 0, 0, "", "")
+            TableList = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.DatenDetailFieldsUser, False, 0, 0, "", "")
             For Each TempRow As DataRow In TableList.Rows
                 NewRow = TmpDT.NewRow()
                 With NewRow
@@ -363,7 +361,7 @@ Partial Public Class frmAssiExportMBCS
             Next
 
             'Zusatzfelder Objekt-Variabel
-            TableList = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.ZusatzfelderAuswahlVarObjekt, False, 0, 0, "", "")
+            TableList = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.DatenDetailFieldsGlobal, False, 0, 0, "", "")
             For Each TempRow As DataRow In TableList.Rows
                 NewRow = TmpDT.NewRow()
                 With NewRow

@@ -209,7 +209,7 @@ Public Class frmAssiImportCloud
                     ' A result below 1 counts as a failed login. Both the result and strName go
                     ' into the error text.
                     If iCloud < 1 Then
-                        clsTaskDialog.ZeigeMeldung(Nothing, "Anmeldung fehlgeschlagen", oCloud.GetLoginErrorText(iCloud, strName), _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
+                        clsTaskDialog.ZeigeMeldung(Nothing, "Anmeldung fehlgeschlagen", oCloud.GetErrorCodeText(iCloud) & vbNewLine & strName, _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
 
                         e.Cancel = True
                         Return
@@ -314,7 +314,7 @@ Public Class frmAssiImportCloud
             iCloud = oCloud.CheckLoginData(strName)
 
             If iCloud < 1 Then
-                Application.ShowMsgBox_Error("Anmeldung fehlgeschlagen", oCloud.GetLoginErrorText(iCloud, strName))
+                Application.ShowMsgBox_Error("Anmeldung fehlgeschlagen", oCloud.GetErrorCodeText(iCloud) & vbNewLine & strName)
                 Return
             End If
 

@@ -160,14 +160,14 @@ Partial Public Class frmAssiImportMBCS
 
         GridGrouping.ListItemSize = _App.Optionen.ViewSettings.ListItemSize
         GridGrouping.ListItemFont = _App.Optionen.ViewSettings.ListItemFont
-        GridGrouping.BreiteAusfuellen = NORNERIO.Standard.Controls.DevEx.GridEx.eBreiteAusfuellen.Spalte
+        GridGrouping.BreiteAusfuellen = NORNERIO.Standard.Controls.DevEx.GridEx.eBreiteAusfuellen.BeiEinerSpalte
         ' Size and font are set before binding. The column width below can only be set once
         ' SetDataSource has created the columns.
         GridGrouping.SetDataSource(propData.DataTable, True, True)
         ' The first column holds the labels and is fixed at 200.
         GridGrouping.SpalteBreite(GridGrouping.SpaltenNamenAlle(0)) = 200
-        GridGrouping.BildlaufWaagerecht = NORNERIO.Standard.Controls.DevEx.GridEx.eBildlauf.Nie
-        GridGrouping.BildlaufSenkrecht = NORNERIO.Standard.Controls.DevEx.GridEx.eBildlauf.AutomatischBefüllt
+        GridGrouping.BildlaufWaagerecht = NORNERIO.Standard.Controls.DevEx.GridEx.eBildlauf.Aus
+        GridGrouping.BildlaufSenkrecht = NORNERIO.Standard.Controls.DevEx.GridEx.eBildlauf.BeiBedarf
 
     End Sub
 
@@ -204,7 +204,7 @@ Partial Public Class frmAssiImportMBCS
         For Each eAddIn In eValues
             ' Undefiniert is never offered. A saved value that matches none of the remaining
             ' members falls back to "0".
-            If eAddIn = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eAddInType.Undefiniert Then Continue For
+            If eAddIn = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eAddInType.Unbekannt Then Continue For
             cboFilter_ID_AddIn.AddItem(CStr(CInt(eAddIn)), NORNERIO.MultiBaseCS.BaseClasses.clsEnums.GetEnumDescription(eAddIn), "", Nothing)
             If lAusgewählterFilter = CInt(eAddIn) Then sAusgewählterWert = CStr(CInt(eAddIn))
         Next

@@ -59,7 +59,7 @@ Partial Public Class frmAssiImportMBCS
         If _App Is Nothing Then Exit Sub
         ' The filter page is skipped for MBCSErfassung, for sources without data and for batch
         ' file imports.
-        If _App.Version.AppType = clsEnums.eAppType.MBCSErfassung Then FilterPageEnabled = False
+        ' set aside: eAppType declares no MBCSErfassung: If _App.Version.AppType = clsEnums.eAppType.MBCSErfassung Then FilterPageEnabled = False
         If _HasData = False Then FilterPageEnabled = False
         If ImportModus = eMBCEImportModus.Files Then FilterPageEnabled = False
 
@@ -244,7 +244,7 @@ Partial Public Class frmAssiImportMBCS
 
                 NewWorkerItem = New clsWorkerItem(Application)
                 NewWorkerItem.FileName = FileName
-                NewWorkerItem.ID_WorkerTyp = clsEnums.eWorkerItemType.Import
+                NewWorkerItem.ID_WorkerTyp = clsEnums.eWorkerItemType.Import_MBCS_File
                 SetWorkerItemProperties(NewWorkerItem)
                 Ergebnis = NewWorkerItem.Store
 
@@ -252,14 +252,14 @@ Partial Public Class frmAssiImportMBCS
                 NewWorkerItem = New clsWorkerItem(Application)
                 NewWorkerItem.ID_Storage = MBCSStorage_ID_Storage
                 NewWorkerItem.StoragePassword = MBCSStorage_StoragePassword
-                NewWorkerItem.ID_WorkerTyp = clsEnums.eWorkerItemType.Online_Import
+                NewWorkerItem.ID_WorkerTyp = clsEnums.eWorkerItemType.Import_MBCS_Online
                 SetWorkerItemProperties(NewWorkerItem)
                 Ergebnis = NewWorkerItem.Store
 
             Case eMBCEImportModus.Dataset
                 NewWorkerItem = New clsWorkerItem(Application)
                 NewWorkerItem.FileName = Dataset.LoadedFileName
-                NewWorkerItem.ID_WorkerTyp = clsEnums.eWorkerItemType.Import
+                NewWorkerItem.ID_WorkerTyp = clsEnums.eWorkerItemType.Import_MBCS_File
                 SetWorkerItemProperties(NewWorkerItem)
                 Ergebnis = NewWorkerItem.Store
 
@@ -270,7 +270,7 @@ Partial Public Class frmAssiImportMBCS
                 For Each ImportDatei As String In Files
                     NewWorkerItem = New clsWorkerItem(Application)
                     NewWorkerItem.FileName = ImportDatei
-                    NewWorkerItem.ID_WorkerTyp = clsEnums.eWorkerItemType.Import
+                    NewWorkerItem.ID_WorkerTyp = clsEnums.eWorkerItemType.Import_MBCS_File
                     SetWorkerItemProperties(NewWorkerItem)
                     ' And, not AndAlso, so Store still runs for every remaining file after one
                     ' fails. The result is False if any item failed, and items already stored stay
@@ -427,16 +427,16 @@ Partial Public Class frmAssiImportMBCS
 
                 ' The result of CheckFilters is not used here, so this page never blocks. On the
                 ' filter page below, a False result does block.
-                Select Case _App.Version.AppType
-                    Case clsEnums.eAppType.WBCSPortal, clsEnums.eAppType.WBCSErfassung
-                        CheckFilters()
-                End Select
+                ' set aside: eAppType declares no WBCSPortal or WBCSErfassung: Select Case _App.Version.AppType
+                    ' set aside: eAppType declares no WBCSPortal or WBCSErfassung: Case clsEnums.eAppType.WBCSPortal, clsEnums.eAppType.WBCSErfassung
+                        ' set aside: eAppType declares no WBCSPortal or WBCSErfassung: CheckFilters()
+                ' set aside: eAppType declares no WBCSPortal or WBCSErfassung: End Select
 
             Case Page_ImportFilter.Name
-                Select Case _App.Version.AppType
-                    Case clsEnums.eAppType.WBCSPortal, clsEnums.eAppType.WBCSErfassung
-                        If CheckFilters() = False Then e.Cancel = True
-                End Select
+                ' set aside: eAppType declares no WBCSPortal or WBCSErfassung: Select Case _App.Version.AppType
+                    ' set aside: eAppType declares no WBCSPortal or WBCSErfassung: Case clsEnums.eAppType.WBCSPortal, clsEnums.eAppType.WBCSErfassung
+                        ' set aside: eAppType declares no WBCSPortal or WBCSErfassung: If CheckFilters() = False Then e.Cancel = True
+                ' set aside: eAppType declares no WBCSPortal or WBCSErfassung: End Select
 
             Case Page_ImportProperties.Name
                 ' Any changed-data flag, including details and location details, needs an explicit

@@ -47,11 +47,11 @@ Partial Public Class frmAssiImportMBCS
 
         ' The species search form is cached in _App.Objects and reused. Every setting changed on
         ' it here therefore persists for later users of the same instance.
-        If _App.Objects.Exists(clsApplication_Objects.eObjects.Art) = False Then
-            _App.Objects.AddObject(clsApplication_Objects.eObjects.Art, New Multibasecs.UserControls.DevEx.frmSearchArt(_App))
+        If _App.Objects.Exists(clsApplication_Objects.eObjects.SearchArt) = False Then
+            _App.Objects.AddObject(clsApplication_Objects.eObjects.SearchArt, New Multibasecs.UserControls.DevEx.frmSearchArt(_App))
         End If
 
-        Dim frmArt As Multibasecs.UserControls.DevEx.frmSearchArt = CType(_App.Objects.GetObject(clsApplication_Objects.eObjects.Art), Multibasecs.UserControls.DevEx.frmSearchArt)
+        Dim frmArt As Multibasecs.UserControls.DevEx.frmSearchArt = CType(_App.Objects.GetObject(clsApplication_Objects.eObjects.SearchArt), Multibasecs.UserControls.DevEx.frmSearchArt)
         With frmArt
             .UseFilterArtentyp = False
             ' Reset after the dialog closes, whatever its result, so later users of the shared
@@ -96,10 +96,10 @@ Partial Public Class frmAssiImportMBCS
             Me.UseWaitCursor = True
             Me.Cursor = Cursors.WaitCursor
 
-            VisibleColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.LRT))
+            VisibleColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHLRT))
             _App.NetObjects.Functions.SetStyle_ListSearch(insFrmSearch, _App)
             With insFrmSearch
-                .Datatable = _App.NetObjects.ComboBoxDatasets.StdDataTable(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.LRT)
+                .Datatable = _App.NetObjects.ComboBoxDatasets.StdDataTable(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.FFHLRT)
                 .IndexColumn = "ID_LRT"
                 .Text = "LRT-Typen auswählen"
                 .HeaderTitle = "Verfügbare LRT-Typen"

@@ -481,7 +481,7 @@ Partial Class frmAssiImportMBCS
         Me.GridGrouping.AllowUserResizeColumns = True
         Me.GridGrouping.AllowUserResizeRows = True
         Me.GridGrouping.ColumnMinWidth = 80
-        Me.GridGrouping.FilterBarModus = NORNERIO.Standard.Controls.DevEx.GridEx.eFilterBarModus.ohne_TextFilter
+        Me.GridGrouping.FilterBarModus = NORNERIO.Standard.Controls.DevEx.GridEx.eFilterBarModus.Simple
         Me.GridGrouping.InternContextmenuOnHeaders_Enabled = False
         Me.GridGrouping.InternContextmenuOnHeaders_ShowColumnSchema = False
         Me.GridGrouping.InternContextmenuOnHeaders_ShowColumnSelector = False

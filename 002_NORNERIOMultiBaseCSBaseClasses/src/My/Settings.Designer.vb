@@ -47,7 +47,7 @@ Namespace My
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("https://service.example/MBCS_Cloud/v3/MBCS_Cloud.asmx")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://localhost:8091/MBCS_Cloud.asmx")>  _
         Public ReadOnly Property AK_MultiBaseCS_BaseClasses_MBCS_Cloud_Web_MBCS_Cloud() As String
             Get
                 Return CType(Me("AK_MultiBaseCS_BaseClasses_MBCS_Cloud_Web_MBCS_Cloud"),String)

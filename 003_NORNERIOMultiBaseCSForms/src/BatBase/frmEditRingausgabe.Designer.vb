@@ -81,7 +81,7 @@ Partial Class frmEditRingausgabe
         Me.txtBundesland.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtBundesland.DataFilter = ""
         Me.txtBundesland.DataTable = Nothing
-        Me.txtBundesland.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.SQL
+        Me.txtBundesland.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtBundesland.DisplayMember = ""
         Me.txtBundesland.ExcludeSearchColumns = CType(resources.GetObject("txtBundesland.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtBundesland.InfoText = ""
@@ -127,7 +127,7 @@ Partial Class frmEditRingausgabe
         Me.txtBundesland.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBundesland.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtBundesland.Ticks = CType(0, Long)
-        Me.txtBundesland.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Table
+        Me.txtBundesland.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtBundesland.Value = ""
         Me.txtBundesland.ValueMember = ""
         Me.txtBundesland.VisibleColumns = CType(resources.GetObject("txtBundesland.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -141,11 +141,11 @@ Partial Class frmEditRingausgabe
         Me.txtSummeFehlendeRinge.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtSummeFehlendeRinge.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtSummeFehlendeRinge.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtSummeFehlendeRinge.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Calculator
+        Me.txtSummeFehlendeRinge.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtSummeFehlendeRinge.ButtonTabStop = False
         Me.txtSummeFehlendeRinge.ButtonToolTip = ""
         Me.txtSummeFehlendeRinge.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtSummeFehlendeRinge.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Simple
+        Me.txtSummeFehlendeRinge.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtSummeFehlendeRinge.ContextMenuInt = Nothing
         Me.txtSummeFehlendeRinge.DisplayMember = ""
         Me.txtSummeFehlendeRinge.DisplayText = ""
@@ -188,7 +188,7 @@ Partial Class frmEditRingausgabe
         Me.txtSummeFehlendeRinge.TextColor = System.Drawing.Color.Black
         Me.txtSummeFehlendeRinge.TextReadOnlyBackColor = System.Drawing.Color.White
         Me.txtSummeFehlendeRinge.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtSummeFehlendeRinge.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtSummeFehlendeRinge.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtSummeFehlendeRinge.Value = ""
         Me.txtSummeFehlendeRinge.ValueMember = ""
         '
@@ -200,11 +200,11 @@ Partial Class frmEditRingausgabe
         Me.txtFehlendeRinge.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtFehlendeRinge.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtFehlendeRinge.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtFehlendeRinge.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Calculator
+        Me.txtFehlendeRinge.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtFehlendeRinge.ButtonTabStop = False
         Me.txtFehlendeRinge.ButtonToolTip = ""
         Me.txtFehlendeRinge.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtFehlendeRinge.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Simple
+        Me.txtFehlendeRinge.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtFehlendeRinge.ContextMenuInt = Nothing
         Me.txtFehlendeRinge.DisplayMember = ""
         Me.txtFehlendeRinge.DisplayText = ""
@@ -247,7 +247,7 @@ Partial Class frmEditRingausgabe
         Me.txtFehlendeRinge.TextColor = System.Drawing.Color.Black
         Me.txtFehlendeRinge.TextReadOnlyBackColor = System.Drawing.Color.White
         Me.txtFehlendeRinge.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtFehlendeRinge.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtFehlendeRinge.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtFehlendeRinge.Value = ""
         Me.txtFehlendeRinge.ValueMember = ""
         '
@@ -267,11 +267,11 @@ Partial Class frmEditRingausgabe
         Me.txtBemerkung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBemerkung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBemerkung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Calculator
+        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtBemerkung.ButtonTabStop = False
         Me.txtBemerkung.ButtonToolTip = ""
         Me.txtBemerkung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Simple
+        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtBemerkung.ContextMenuInt = Nothing
         Me.txtBemerkung.DisplayMember = ""
         Me.txtBemerkung.DisplayText = ""
@@ -314,7 +314,7 @@ Partial Class frmEditRingausgabe
         Me.txtBemerkung.TextColor = System.Drawing.Color.Black
         Me.txtBemerkung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBemerkung.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBemerkung.Value = ""
         Me.txtBemerkung.ValueMember = ""
         '
@@ -326,11 +326,11 @@ Partial Class frmEditRingausgabe
         Me.txtMenge.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtMenge.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtMenge.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtMenge.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Calculator
+        Me.txtMenge.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtMenge.ButtonTabStop = False
         Me.txtMenge.ButtonToolTip = ""
         Me.txtMenge.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtMenge.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Simple
+        Me.txtMenge.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtMenge.ContextMenuInt = Nothing
         Me.txtMenge.DisplayMember = ""
         Me.txtMenge.DisplayText = ""
@@ -373,7 +373,7 @@ Partial Class frmEditRingausgabe
         Me.txtMenge.TextColor = System.Drawing.Color.Black
         Me.txtMenge.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtMenge.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtMenge.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtMenge.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtMenge.Value = ""
         Me.txtMenge.ValueMember = ""
         '
@@ -386,7 +386,7 @@ Partial Class frmEditRingausgabe
         Me.txtRingfarbe.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtRingfarbe.DataFilter = ""
         Me.txtRingfarbe.DataTable = Nothing
-        Me.txtRingfarbe.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.SQL
+        Me.txtRingfarbe.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtRingfarbe.DisplayMember = ""
         Me.txtRingfarbe.ExcludeSearchColumns = CType(resources.GetObject("txtRingfarbe.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtRingfarbe.InfoText = ""
@@ -432,7 +432,7 @@ Partial Class frmEditRingausgabe
         Me.txtRingfarbe.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtRingfarbe.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtRingfarbe.Ticks = CType(0, Long)
-        Me.txtRingfarbe.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Table
+        Me.txtRingfarbe.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtRingfarbe.Value = ""
         Me.txtRingfarbe.ValueMember = ""
         Me.txtRingfarbe.VisibleColumns = CType(resources.GetObject("txtRingfarbe.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -446,11 +446,11 @@ Partial Class frmEditRingausgabe
         Me.txtSerienNr.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtSerienNr.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtSerienNr.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtSerienNr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Calculator
+        Me.txtSerienNr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtSerienNr.ButtonTabStop = False
         Me.txtSerienNr.ButtonToolTip = ""
         Me.txtSerienNr.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtSerienNr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Simple
+        Me.txtSerienNr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtSerienNr.ContextMenuInt = Nothing
         Me.txtSerienNr.DisplayMember = ""
         Me.txtSerienNr.DisplayText = ""
@@ -493,7 +493,7 @@ Partial Class frmEditRingausgabe
         Me.txtSerienNr.TextColor = System.Drawing.Color.Black
         Me.txtSerienNr.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtSerienNr.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtSerienNr.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtSerienNr.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtSerienNr.Value = ""
         Me.txtSerienNr.ValueMember = ""
         '
@@ -555,11 +555,11 @@ Partial Class frmEditRingausgabe
         Me.txtSerie.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtSerie.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtSerie.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtSerie.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Calculator
+        Me.txtSerie.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtSerie.ButtonTabStop = False
         Me.txtSerie.ButtonToolTip = ""
         Me.txtSerie.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtSerie.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Simple
+        Me.txtSerie.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtSerie.ContextMenuInt = Nothing
         Me.txtSerie.DisplayMember = ""
         Me.txtSerie.DisplayText = ""
@@ -602,7 +602,7 @@ Partial Class frmEditRingausgabe
         Me.txtSerie.TextColor = System.Drawing.Color.Black
         Me.txtSerie.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtSerie.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtSerie.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtSerie.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtSerie.Value = ""
         Me.txtSerie.ValueMember = ""
         '

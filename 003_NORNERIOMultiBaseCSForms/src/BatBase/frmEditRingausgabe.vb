@@ -121,17 +121,17 @@ Public Class frmEditRingausgabe
 
             If txtBundesland.DataTable Is Nothing Then
                 displayValues.Clear()
-                displayValues.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.eBundesland))
+                displayValues.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Bundesland))
                 filterTextBox = txtBundesland
-                filterTextBox.Type = Standard.Controls.FilterTextBox.eType.Table
+                filterTextBox.Type = Standard.Controls.FilterTextBox.eType.DropDownList
                 filterTextBox.OwnerForm = Me.ParentForm
-                filterTextBox.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.eBundesland, True), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.eBundesland), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.eBundesland), displayValues)
+                filterTextBox.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Bundesland, True), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Bundesland), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Bundesland), displayValues)
                 filterTextBox.IsShowAllIfOnlyOneLeft = True
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtBundesland.DataTable, clsComboBoxDatasets.eComboDatasetTyp.eBundesland)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtBundesland.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Bundesland)
             End If
-            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBundesland.DataTable, clsComboBoxDatasets.eComboDatasetTyp.eBundesland, bundeslandID) = False Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtBundesland.DataTable, clsComboBoxDatasets.eComboDatasetTyp.eBundesland, bundeslandID)
+            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBundesland.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Bundesland, bundeslandID) = False Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtBundesland.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Bundesland, bundeslandID)
             End If
 
             txtBundesland.Refresh()
@@ -143,17 +143,17 @@ Public Class frmEditRingausgabe
 
             If txtRingfarbe.DataTable Is Nothing Then
                 displayValues.Clear()
-                displayValues.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.eRingFarben))
+                displayValues.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BatBase_Ringfarbe))
                 filterTextBox = txtRingfarbe
-                filterTextBox.Type = Standard.Controls.FilterTextBox.eType.Table
+                filterTextBox.Type = Standard.Controls.FilterTextBox.eType.DropDownList
                 filterTextBox.OwnerForm = Me.ParentForm
-                filterTextBox.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.eRingFarben, True), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.eRingFarben), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.eRingFarben), displayValues)
+                filterTextBox.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BatBase_Ringfarbe, True), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BatBase_Ringfarbe), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.BatBase_Ringfarbe), displayValues)
                 filterTextBox.IsShowAllIfOnlyOneLeft = True
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtRingfarbe.DataTable, clsComboBoxDatasets.eComboDatasetTyp.eRingFarben)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtRingfarbe.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BatBase_Ringfarbe)
             End If
-            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtRingfarbe.DataTable, clsComboBoxDatasets.eComboDatasetTyp.eRingFarben, farbeID) = False Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtRingfarbe.DataTable, clsComboBoxDatasets.eComboDatasetTyp.eRingFarben, farbeID)
+            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtRingfarbe.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BatBase_Ringfarbe, farbeID) = False Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtRingfarbe.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BatBase_Ringfarbe, farbeID)
             End If
 
             txtRingfarbe.Refresh()

@@ -118,7 +118,7 @@ Partial Class frmRingausgabe
         Me.GridGroupingEx.ColumnMinWidth = 100
         Me.GridGroupingEx.Dock = DockStyle.Fill
         Me.GridGroupingEx.ExcludeColumns = CType(resources.GetObject("GridGroupingEx.ExcludeColumns"), List(Of String))
-        Me.GridGroupingEx.FilterBarModus = GridGroupingEx.eFilterBarModus.Normal
+        Me.GridGroupingEx.FilterBarModus = GridGroupingEx.eFilterBarModus.Simple
         Me.GridGroupingEx.InternContextmenuOnHeaders_Enabled = False
         Me.GridGroupingEx.InternContextmenuOnHeaders_ShowColumnSchema = False
         Me.GridGroupingEx.InternContextmenuOnHeaders_ShowColumnSelector = False
@@ -138,8 +138,8 @@ Partial Class frmRingausgabe
         Me.GridGroupingEx.IsUseGridLines = False
         Me.GridGroupingEx.IsUseInternColumnRemove = False
         Me.GridGroupingEx.IsUseInternColumnSelection = False
-        Me.GridGroupingEx.ListItemFont = GridGroupingEx.eListItemFont.Normal
-        Me.GridGroupingEx.ListItemSize = GridGroupingEx.eListItemSize.Normal
+        Me.GridGroupingEx.ListItemFont = GridGroupingEx.eListItemFont.[Default]
+        Me.GridGroupingEx.ListItemSize = GridGroupingEx.eListItemSize.[Default]
         Me.GridGroupingEx.Location = New Point(0, 31)
         Me.GridGroupingEx.MaxRowsFilterBar = 50000
         Me.GridGroupingEx.MultiSelect = True

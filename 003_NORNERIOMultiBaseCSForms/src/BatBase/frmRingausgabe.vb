@@ -79,14 +79,13 @@ Public Class frmRingausgabe
             ' line from touching it.
             If GUID_Beobachter = "" Then Return False
 
-            ' Editing needs all three conditions: the observer is a TrupperIn type, the
+            ' Editing needs all three conditions: the observer is a BatBase ringer, the
             ' application type is BatBase, and the user holds AllowEditBatBaseOrte.
             Select Case _Beobachter.ID_Personentyp
-                Case clsEnums.ePersonentyp.TrupperIn,
-                    clsEnums.ePersonentyp.TrupperIn_EhrenamtlicheR
+                Case clsEnums.ePersonentyp.BatBase_Beringer
                     With _App
                         Select Case .Version.AppType
-                            Case clsEnums.eAppType.BatBase
+                            Case clsEnums.eAppType.BatBaseCS_DB
                                 If .UserRights.AllowEditBatBaseOrte = False Then Return False
                                 Return True
                             Case Else
@@ -412,7 +411,7 @@ Public Class frmRingausgabe
 
         If e.TableCellIdentity.Column Is Nothing Then Exit Sub
         ' Only data cells are restyled. Header, caption and filter cells keep their default style.
-        If e.TableCellIdentity.TableCellType <> GridTableCellType.RecordRowCell And e.TableCellIdentity.TableCellType <> GridTableCellType.FrozenRecordRowCell Then Exit Sub
+        If e.TableCellIdentity.TableCellType <> GridTableCellType.RecordFieldCell And e.TableCellIdentity.TableCellType <> GridTableCellType.AlternateRecordFieldCell Then Exit Sub
 
         Dim gr As GridRecord = CType(e.TableCellIdentity.DisplayElement.ParentRecord, GridRecord)
         If gr Is Nothing Then Exit Sub

@@ -132,7 +132,7 @@ Partial Class frmCreateRinge
         Me.txtRingmaterial.TextActiveBackColor = System.Drawing.Color.White
         Me.txtRingmaterial.TextBackColor = System.Drawing.Color.White
         Me.txtRingmaterial.Ticks = CType(0, Long)
-        Me.txtRingmaterial.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.StringValue
+        Me.txtRingmaterial.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtRingmaterial.Value = ""
         Me.txtRingmaterial.VisibleColumns = CType(resources.GetObject("txtRingmaterial.VisibleColumns"), System.Collections.Generic.List(Of String))
         '
@@ -144,11 +144,11 @@ Partial Class frmCreateRinge
         Me.txtRingnummerLast.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtRingnummerLast.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtRingnummerLast.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtRingnummerLast.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.NO
+        Me.txtRingnummerLast.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtRingnummerLast.ButtonTabStop = False
         Me.txtRingnummerLast.ButtonToolTip = ""
         Me.txtRingnummerLast.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtRingnummerLast.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.None
+        Me.txtRingnummerLast.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtRingnummerLast.ContextMenuInt = Nothing
         Me.txtRingnummerLast.DisplayMember = ""
         Me.txtRingnummerLast.DisplayText = ""
@@ -185,7 +185,7 @@ Partial Class frmCreateRinge
         Me.txtRingnummerLast.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtRingnummerLast.TextColor = System.Drawing.Color.Black
         Me.txtRingnummerLast.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtRingnummerLast.Type = NORNERIO.Standard.Controls.Eingabe.eType.Integer
+        Me.txtRingnummerLast.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtRingnummerLast.Value = ""
         Me.txtRingnummerLast.ValueMember = ""
         '
@@ -197,11 +197,11 @@ Partial Class frmCreateRinge
         Me.txtRingnummerStart.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtRingnummerStart.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtRingnummerStart.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtRingnummerStart.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.NO
+        Me.txtRingnummerStart.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtRingnummerStart.ButtonTabStop = False
         Me.txtRingnummerStart.ButtonToolTip = ""
         Me.txtRingnummerStart.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtRingnummerStart.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.None
+        Me.txtRingnummerStart.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtRingnummerStart.ContextMenuInt = Nothing
         Me.txtRingnummerStart.DisplayMember = ""
         Me.txtRingnummerStart.DisplayText = ""
@@ -238,7 +238,7 @@ Partial Class frmCreateRinge
         Me.txtRingnummerStart.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtRingnummerStart.TextColor = System.Drawing.Color.Black
         Me.txtRingnummerStart.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtRingnummerStart.Type = NORNERIO.Standard.Controls.Eingabe.eType.Integer
+        Me.txtRingnummerStart.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtRingnummerStart.Value = ""
         Me.txtRingnummerStart.ValueMember = ""
         '
@@ -282,7 +282,7 @@ Partial Class frmCreateRinge
         Me.txtBeringer.TextActiveBackColor = System.Drawing.Color.White
         Me.txtBeringer.TextBackColor = System.Drawing.Color.White
         Me.txtBeringer.Ticks = CType(0, Long)
-        Me.txtBeringer.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.StringValue
+        Me.txtBeringer.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtBeringer.Value = ""
         Me.txtBeringer.VisibleColumns = CType(resources.GetObject("txtBeringer.VisibleColumns"), System.Collections.Generic.List(Of String))
         '

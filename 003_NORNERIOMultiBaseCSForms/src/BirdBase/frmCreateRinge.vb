@@ -76,22 +76,22 @@ Public Class frmCreateRinge
 
             ' Or evaluates both sides. InCache is therefore always queried, even when the control
             ' has no table yet.
-            If txtRingmaterial.DataTable Is Nothing Or Not Application.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Ringmaterial) Then
+            If txtRingmaterial.DataTable Is Nothing Or Not Application.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Ringmaterial) Then
                 DisplayMembers.Clear()
-                DisplayMembers.Add(CStr(Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Ringmaterial)))
+                DisplayMembers.Add(CStr(Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Ringmaterial)))
                 With txtRingmaterial
-                    .Type = FilterTextBox.eType.AutoRemoteSearch
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Ringmaterial, True, 0, clsEnums.eAddInType.NO), CStr(Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Ringmaterial)), CStr(Application.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Ringmaterial)), DisplayMembers)
+                    .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Ringmaterial, True, 0, clsEnums.eAddInType.Unbekannt), CStr(Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Ringmaterial)), CStr(Application.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Ringmaterial)), DisplayMembers)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
-                Application.NetObjects.ComboBoxDatasets.ClearValues(txtRingmaterial.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Ringmaterial)
+                Application.NetObjects.ComboBoxDatasets.ClearValues(txtRingmaterial.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Ringmaterial)
             End If
             ' The value is added to the table before it is assigned, so the picker can show it
             ' even if the loaded list lacks it.
-            If Not Application.NetObjects.ComboBoxDatasets.ContainsValue(txtRingmaterial.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Ringmaterial, tmp) Then
-                Application.NetObjects.ComboBoxDatasets.AddValue(txtRingmaterial.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Ringmaterial, tmp)
+            If Not Application.NetObjects.ComboBoxDatasets.ContainsValue(txtRingmaterial.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Ringmaterial, tmp) Then
+                Application.NetObjects.ComboBoxDatasets.AddValue(txtRingmaterial.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Ringmaterial, tmp)
             End If
             If txtRingmaterial.MustRefresh Then
                 txtRingmaterial.Refresh()
@@ -106,20 +106,20 @@ Public Class frmCreateRinge
                 Dim EmptyGuid As Guid = Guid.Empty
                 tmp = NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID_Std(EmptyGuid.ToString)
             End If
-            If txtBeringer.DataTable Is Nothing Or Not Application.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Beringer) Then
+            If txtBeringer.DataTable Is Nothing Or Not Application.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Beringer) Then
                 DisplayMembers.Clear()
-                DisplayMembers.Add(CStr(Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beringer)))
+                DisplayMembers.Add(CStr(Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Beringer)))
                 With txtBeringer
-                    .Type = FilterTextBox.eType.AutoRemoteSearch
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Beringer, True, 0, clsEnums.eAddInType.NO, Application.NetObjects.BirdBaseZentralen.HomeZentraleOrSQL, ""), CStr(Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beringer)), CStr(Application.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Beringer)), DisplayMembers)
+                    .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Beringer, True, 0, clsEnums.eAddInType.Unbekannt, Application.NetObjects.BirdBaseZentralen.HomeZentraleOrSQL, ""), CStr(Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Beringer)), CStr(Application.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Beringer)), DisplayMembers)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
-                Application.NetObjects.ComboBoxDatasets.ClearValues(txtBeringer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beringer)
+                Application.NetObjects.ComboBoxDatasets.ClearValues(txtBeringer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Beringer)
             End If
-            If Not Application.NetObjects.ComboBoxDatasets.ContainsValue(txtBeringer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beringer, tmp) Then
-                Application.NetObjects.ComboBoxDatasets.AddValue(txtBeringer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beringer, tmp)
+            If Not Application.NetObjects.ComboBoxDatasets.ContainsValue(txtBeringer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Beringer, tmp) Then
+                Application.NetObjects.ComboBoxDatasets.AddValue(txtBeringer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Beringer, tmp)
             End If
             If txtBeringer.MustRefresh Then
                 txtBeringer.Refresh()

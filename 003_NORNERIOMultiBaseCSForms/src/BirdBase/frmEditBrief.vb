@@ -73,7 +73,7 @@ Public Class frmEditBrief
         End Set
     End Property
 
-    Public Property ID_Brieftyp As BaseClasses.clsEnums.eBrieftypen = BaseClasses.clsEnums.eBrieftypen.Brutvogel
+    Public Property ID_Brieftyp As BaseClasses.clsEnums.eBrieftypen = BaseClasses.clsEnums.eBrieftypen.KeinBrief
 
     Public Property ID_Sprache As eSprache
         Get

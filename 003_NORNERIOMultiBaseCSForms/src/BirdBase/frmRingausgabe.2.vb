@@ -144,8 +144,8 @@ Partial Public Class frmRingausgabe
             ' The filter settings are reapplied on every access, so the cached object always
             ' follows the currently selected series.
             With _RingeZentrale
-                .ID_AddIn = eAddInType.Ringausgabe
-                .Modus = clsRinge.eModus.Zentrale
+                .ID_AddIn = eAddInType.Birdbase
+                .Modus = clsRinge.eModus.ZentraleRingserie
                 .GUID_Ringserie = Me.GUID_Ringserie
                 .MaxRows = 0
             End With
@@ -166,7 +166,7 @@ Partial Public Class frmRingausgabe
             If GridGroupingZentrale.TableDescriptor.Columns.Contains("GUID_Ring") Then
                 Return GridGroupingZentrale.SelectedValuesList("GUID_Ring")
             Else
-                Dim tBereichEnum As SelectedRecordsCollectionEnumerator = GridGroupingZentrale.Table.SelectedRecords.GetEnumerator()
+                Dim tBereichEnum As IEnumerator = GridGroupingZentrale.Table.SelectedRecords.GetEnumerator()
                 Dim tStart, tEnde As Integer
 
                 While tBereichEnum.MoveNext()

@@ -30,20 +30,20 @@ Partial Public Class frmRingausgabe
     ''' Menu_Clicked handler. Write-off and restore have separate ids for each side, so one handler
     ''' can tell the central stock (10006/10007) from the ringer stock (10003/10004).
     ''' </summary>
-    Private Const cCMenu_RingeAusgabe As Int32 = 10001
-    Private Const cCMenu_RingeRueckgabe As Int32 = 10002
-    Private Const cCMenu_RingeVerloren_Beringer As Int32 = 10003
-    Private Const cCMenu_RingeGefunden_Beringer As Int32 = 10004
-    Private Const cCMenu_RingeWeitergabe As Int32 = 10005
+    ' set aside: declared again in frmRingausgabe.vb: Private Const cCMenu_RingeAusgabe As Int32 = 10001
+    ' set aside: declared again in frmRingausgabe.vb: Private Const cCMenu_RingeRueckgabe As Int32 = 10002
+    ' set aside: declared again in frmRingausgabe.vb: Private Const cCMenu_RingeVerloren_Beringer As Int32 = 10003
+    ' set aside: declared again in frmRingausgabe.vb: Private Const cCMenu_RingeGefunden_Beringer As Int32 = 10004
+    ' set aside: declared again in frmRingausgabe.vb: Private Const cCMenu_RingeWeitergabe As Int32 = 10005
 
-    Private Const cCMenu_RingeVerloren_Zentrale As Int32 = 10006
-    Private Const cCMenu_RingeGefunden_Zentrale As Int32 = 10007
+    ' set aside: declared again in frmRingausgabe.vb: Private Const cCMenu_RingeVerloren_Zentrale As Int32 = 10006
+    ' set aside: declared again in frmRingausgabe.vb: Private Const cCMenu_RingeGefunden_Zentrale As Int32 = 10007
 
-    Private Const cCMenu_CopyRingBereich_Zentrale As Int32 = 10008
-    Private Const cCMenu_CopyRingbereich_Beringer As Int32 = 10009
+    ' set aside: declared again in frmRingausgabe.vb: Private Const cCMenu_CopyRingBereich_Zentrale As Int32 = 10008
+    ' set aside: declared again in frmRingausgabe.vb: Private Const cCMenu_CopyRingbereich_Beringer As Int32 = 10009
 
-    Private Const cCMenu_CopyRingBereich_Zentrale_Separator As Int32 = 10010
-    Private Const cCMenu_CopyRingbereich_Beringer_Separator As Int32 = 10011
+    ' set aside: declared again in frmRingausgabe.vb: Private Const cCMenu_CopyRingBereich_Zentrale_Separator As Int32 = 10010
+    ' set aside: declared again in frmRingausgabe.vb: Private Const cCMenu_CopyRingbereich_Beringer_Separator As Int32 = 10011
 
 #End Region
 
@@ -117,7 +117,7 @@ Partial Public Class frmRingausgabe
         ' in step with the current Beringer and Ringserie text boxes.
         With _RingeBeringer
             .ID_AddIn = clsEnums.eAddInType.BirdBase
-            .Modus = clsRinge.eModus.LoadList
+            .Modus = clsRinge.eModus.BeringerRingserie
             .GUID_Ringserie = GUID_Ringserie
             .GUID_Beobachter = GUID_Beobachter
             '

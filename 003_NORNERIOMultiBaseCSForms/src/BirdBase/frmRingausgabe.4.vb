@@ -38,20 +38,20 @@ Partial Public Class frmRingausgabe
         RibbonButtonGroup.MaximumSize = ComponentFactory.Krypton.Ribbon.GroupItemSize.Large
 
         ' Aktionen -> ausgeben
-        _Ribbon.Control_Create_KryptonRibbonGroupButton(RibbonButtonGroup, "Ringe", "ausgeben", _App.NetObjects.RessourcenFiles.GetImage(ciIconsWord64),
-                             _App.NetObjects.RessourcenFiles.GetImage(ciIconsWord16), cCMenu_RingeAusgabe,
+        _Ribbon.Control_Create_KryptonRibbonGroupButton(RibbonButtonGroup, "Ringe", "ausgeben", _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons32.Word),
+                             _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Word), cCMenu_RingeAusgabe,
                              ComponentFactory.Krypton.Ribbon.GroupButtonType.Push, "Ringe ausgeben", "Ringe an den Beringer ausgeben.", Keys.Control Or Keys.Right,
                              True, True, AddressOf Menu_Clicked)
 
         ' Aktionen -> Ring abschreiben
-        _Ribbon.Control_Create_KryptonRibbonGroupButton(RibbonButtonGroup, "Ringe", "abschreiben", _App.NetObjects.RessourcenFiles.GetImage(ciIconsVenn32),
-                         _App.NetObjects.RessourcenFiles.GetImage(ciIconsVenn16), cCMenu_RingeVerloren_Zentrale,
+        _Ribbon.Control_Create_KryptonRibbonGroupButton(RibbonButtonGroup, "Ringe", "abschreiben", _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons32.Delete),
+                         _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Delete), cCMenu_RingeVerloren_Zentrale,
                          ComponentFactory.Krypton.Ribbon.GroupButtonType.Push, "Ringe abschreiben", "Kennzeichnet die ausgewählten" & vbNewLine & "Ringe in der Zentrale als abgeschrieben.",
                          0, True, True, AddressOf Menu_Clicked)
 
         ' Aktionen -> Ring wiederherstellen
-        _Ribbon.Control_Create_KryptonRibbonGroupButton(RibbonButtonGroup, "Ringe", "wiederherstellen", _App.NetObjects.RessourcenFiles.GetImage(ciIconsUndo32),
-                 _App.NetObjects.RessourcenFiles.GetImage(ciIconsUndo16), cCMenu_RingeGefunden_Zentrale,
+        _Ribbon.Control_Create_KryptonRibbonGroupButton(RibbonButtonGroup, "Ringe", "wiederherstellen", _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons32.Undo),
+                 _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Undo), cCMenu_RingeGefunden_Zentrale,
                  ComponentFactory.Krypton.Ribbon.GroupButtonType.Push, "Ringe wiederherstellen", "Kennzeichnet die ausgewählten" & vbNewLine & "Ringe in der Zentrale als verfügbar.",
                  0, True, True, AddressOf Menu_Clicked)
 
@@ -63,8 +63,8 @@ Partial Public Class frmRingausgabe
         RibbonButtonGroup.MaximumSize = ComponentFactory.Krypton.Ribbon.GroupItemSize.Large
 
         'Aktionen -> Filter entfernen
-        _Ribbon.Control_Create_KryptonRibbonGroupButton(RibbonButtonGroup, "Filter", "entfernen", _App.NetObjects.RessourcenFiles.GetImage(ciIconsFilterClear32),
-                 _App.NetObjects.RessourcenFiles.GetImage(ciIconsFilterClear16), cCMenu_FilterEntfernen_Zentrale,
+        _Ribbon.Control_Create_KryptonRibbonGroupButton(RibbonButtonGroup, "Filter", "entfernen", _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons32.FilterDelete_1),
+                 _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.FilterDelete), cCMenu_FilterEntfernen_Zentrale,
                  ComponentFactory.Krypton.Ribbon.GroupButtonType.Push, "Filter entfernen", "Zeigt alle verfügbaren Ringe der" & vbNewLine & "Zentrale für die gewählte Ringserien an.",
                  0, True, True, AddressOf Menu_Clicked)
 
@@ -83,20 +83,20 @@ Partial Public Class frmRingausgabe
         RibbonButtonGroup.MaximumSize = ComponentFactory.Krypton.Ribbon.GroupItemSize.Large
 
         ' Aktionen -> zurückgeben
-        _Ribbon.Control_Create_KryptonRibbonGroupButton(RibbonButtonGroup, "Ringe", "zurückgeben", _App.NetObjects.RessourcenFiles.GetImage(ciIconsSave32),
-                             _App.NetObjects.RessourcenFiles.GetImage(ciIconsSave16), cCMenu_RingeRueckgabe,
+        _Ribbon.Control_Create_KryptonRibbonGroupButton(RibbonButtonGroup, "Ringe", "zurückgeben", _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons32.Save),
+                             _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Save), cCMenu_RingeRueckgabe,
                              ComponentFactory.Krypton.Ribbon.GroupButtonType.Push, "Ringe zurückgeben", "Ringe an die Zentrale zurückgeben.", Keys.Control Or Keys.Left,
                              True, True, AddressOf Menu_Clicked)
 
         ' Aktionen -> Ring abschreiben
-        _Ribbon.Control_Create_KryptonRibbonGroupButton(RibbonButtonGroup, "Ringe", "abschreiben", _App.NetObjects.RessourcenFiles.GetImage(ciIconsVenn32),
-                         _App.NetObjects.RessourcenFiles.GetImage(ciIconsVenn16), cCMenu_RingeVerloren_Beringer,
+        _Ribbon.Control_Create_KryptonRibbonGroupButton(RibbonButtonGroup, "Ringe", "abschreiben", _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons32.Delete),
+                         _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Delete), cCMenu_RingeVerloren_Beringer,
                          ComponentFactory.Krypton.Ribbon.GroupButtonType.Push, "Ringe abschreiben", "Kennzeichnet die ausgewählten" & vbNewLine & "Ringe beim Beringer als abgeschrieben.",
                          0, True, True, AddressOf Menu_Clicked)
 
         ' Aktionen -> Ring wiederherstellen
-        _Ribbon.Control_Create_KryptonRibbonGroupButton(RibbonButtonGroup, "Ringe", "wiederherstellen", _App.NetObjects.RessourcenFiles.GetImage(ciIconsUndo32),
-                 _App.NetObjects.RessourcenFiles.GetImage(ciIconsUndo16), cCMenu_RingeGefunden_Beringer,
+        _Ribbon.Control_Create_KryptonRibbonGroupButton(RibbonButtonGroup, "Ringe", "wiederherstellen", _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons32.Undo),
+                 _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Undo), cCMenu_RingeGefunden_Beringer,
                  ComponentFactory.Krypton.Ribbon.GroupButtonType.Push, "Ringe wiederherstellen", "Kennzeichnet die ausgewählten" & vbNewLine & "Ringe beim Beringer als verfügbar.",
                  0, True, True, AddressOf Menu_Clicked)
 
@@ -108,14 +108,14 @@ Partial Public Class frmRingausgabe
         RibbonButtonGroup.MaximumSize = ComponentFactory.Krypton.Ribbon.GroupItemSize.Large
 
         ' Aktionen -> Transfer
-        _Ribbon.Control_Create_KryptonRibbonGroupButton(RibbonButtonGroup, "Ringe", "weitergeben", _App.NetObjects.RessourcenFiles.GetImage(ciIconsForward32),
-                             _App.NetObjects.RessourcenFiles.GetImage(ciIconsForward16), cCMenu_RingeWeitergabe,
+        _Ribbon.Control_Create_KryptonRibbonGroupButton(RibbonButtonGroup, "Ringe", "weitergeben", _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons32.Media_Step_forward),
+                             _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Media_Step_forward), cCMenu_RingeWeitergabe,
                              ComponentFactory.Krypton.Ribbon.GroupButtonType.Push, "Ringe weitergeben", "Ringe an einen anderen Beringer weitergeben.", 0,
                              True, True, AddressOf Menu_Clicked)
 
         'Aktionen -> Filter entfernen
-        _Ribbon.Control_Create_KryptonRibbonGroupButton(RibbonButtonGroup, "Filter", "entfernen", _App.NetObjects.RessourcenFiles.GetImage(ciIconsFilterClear32),
-                 _App.NetObjects.RessourcenFiles.GetImage(ciIconsFilterClear16), cCMenu_FilterEntfernen_Beringer,
+        _Ribbon.Control_Create_KryptonRibbonGroupButton(RibbonButtonGroup, "Filter", "entfernen", _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons32.FilterDelete_1),
+                 _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.FilterDelete), cCMenu_FilterEntfernen_Beringer,
                  ComponentFactory.Krypton.Ribbon.GroupButtonType.Push, "Filter entfernen", "Zeigt alle verfügbaren Ringe des" & vbNewLine & "Beringers für die gewählte Ringserien an.",
                  0, True, True, AddressOf Menu_Clicked)
 
@@ -133,15 +133,15 @@ Partial Public Class frmRingausgabe
         RibbonButtonGroup.MaximumSize = ComponentFactory.Krypton.Ribbon.GroupItemSize.Large
 
         ' Aktionen -> Für Ringliste markieren
-        _Ribbon.Control_Create_KryptonRibbonGroupButton(RibbonButtonGroup, "Für Ringliste", "markieren", _App.NetObjects.RessourcenFiles.GetImage(ciIconsTodo32),
-                                 _App.NetObjects.RessourcenFiles.GetImage(ciIconsTodo16), cCMenu_Add_To_Ringeliste,
+        _Ribbon.Control_Create_KryptonRibbonGroupButton(RibbonButtonGroup, "Für Ringliste", "markieren", _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons32.List_Bullets),
+                                 _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.ToDo), cCMenu_Add_To_Ringeliste,
                                  ComponentFactory.Krypton.Ribbon.GroupButtonType.Push, "Für Ringliste markieren", "Markiert den aktuellen Beringer" & vbNewLine & "für die Ausgabe einer Ringliste.",
                                  0, True, True, AddressOf Menu_Clicked)
 
         ' Enabled only when HasAusgabe is True. It calls CreateRinglisten, which works through
         ' every marked ringer.
-        _Ribbon.Control_Create_KryptonRibbonGroupButton(RibbonButtonGroup, "Ringausgabe", "abschließen", _App.NetObjects.RessourcenFiles.GetImage(ciIconsEmailAddInbox32),
-                             _App.NetObjects.RessourcenFiles.GetImage(ciIconsEmailAddInbox16), cCMenu_Ringeliste_erstellen,
+        _Ribbon.Control_Create_KryptonRibbonGroupButton(RibbonButtonGroup, "Ringausgabe", "abschließen", _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons32.Mail_OK),
+                             _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Mail_OK), cCMenu_Ringeliste_erstellen,
                              ComponentFactory.Krypton.Ribbon.GroupButtonType.Push, "Ringausgabe abschließen", "Erstellt alle notwendigen Ringlisten und" & vbNewLine & "sendet diese bei Bedarf an die Beringer.",
                              0, True, True, AddressOf Menu_Clicked)
 
@@ -222,12 +222,12 @@ Partial Public Class frmRingausgabe
             Value = CInt(s)
         End If
 
-        If Not IsNumber(s) Then
+        If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(s) Then
             ' Ribbon buttons are not ToolStripMenuItems, so their Tag is read late-bound from the
             ' sender.
             If s Is Nothing Then s = sender.Tag
             ' A sender without a numeric Tag leaves here, before RefreshButtons runs.
-            If Not IsNumber(s) Then Exit Sub
+            If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(s) Then Exit Sub
             Value = CInt(s)
         End If
 

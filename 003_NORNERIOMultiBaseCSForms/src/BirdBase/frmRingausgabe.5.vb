@@ -46,11 +46,11 @@ Partial Public Class frmRingausgabe
                 StdValues.Add(CStr(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter)))
 
                 With txtBeringer
-                    .Type = FilterTextBox.eType.ComboBox
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
                     ' Ringers are limited by the home-central filter from
                     ' BirdBaseZentralen.HomeZentraleOrSQL.
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Beobachter, True, 0, clsEnums.eAddInType.FormORAction, _App.NetObjects.BirdBaseZentralen.HomeZentraleOrSQL, ""), CStr(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter)), CStr(_App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter)), StdValues)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Beobachter, True, 0, clsEnums.eAddInType.Unbekannt, _App.NetObjects.BirdBaseZentralen.HomeZentraleOrSQL, ""), CStr(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter)), CStr(_App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter)), StdValues)
                     .IsShowAllIfOnlyOneLeft = False
                     .IsOpenPopupIfNone = False
                 End With
@@ -82,16 +82,16 @@ Partial Public Class frmRingausgabe
             If _App.Optionen.BirdBaseSettings.IsUseBirdBaseMode_Beobachter Then
 
                 With txtBeringer
-                    .OnlySearchColumns_Clear()
-                    .OnlySearchColumns_Add("BeobachterBirdBase")
-                    .OnlySearchColumns_Add("Code_Beringer")
+                    .OnlySearchColumns.Clear()
+                    .OnlySearchColumns.Add("BeobachterBirdBase")
+                    .OnlySearchColumns.Add("Code_Beringer")
                     .SearchInText = False
                 End With
 
             Else
 
                 With txtBeringer
-                    .OnlySearchColumns_Clear()
+                    .OnlySearchColumns.Clear()
                     .SearchInText = True
                 End With
 
@@ -109,10 +109,10 @@ Partial Public Class frmRingausgabe
                 StdValues.Add(CStr(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Ringserie)))
 
                 With txtRingserie
-                    .Type = FilterTextBox.eType.ComboBox
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
                     ' Only ring series of the home central are offered.
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Ringserie, True, 0, clsEnums.eAddInType.FormORAction, "Flag_HomeZentrale=1", ""),
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Ringserie, True, 0, clsEnums.eAddInType.Unbekannt, "Flag_HomeZentrale=1", ""),
                                   CStr(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Ringserie)),
                                   CStr(_App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Ringserie)), StdValues)
                     .IsShowAllIfOnlyOneLeft = False
@@ -194,9 +194,9 @@ Partial Public Class frmRingausgabe
 
             ' The grid shows either only lost rings or only rings that are not lost, never both.
             If IsShowVerlorenZentrale = True Then
-                RingeZentrale.ModusVerloren = clsRinge.eModusVerloren.NurVerlorene
+                RingeZentrale.ModusVerloren = clsRinge.eModusVerloren.NurVerloren
             Else
-                RingeZentrale.ModusVerloren = clsRinge.eModusVerloren.OhneVerlorene
+                RingeZentrale.ModusVerloren = clsRinge.eModusVerloren.NurNichtVerloren
             End If
 
             DT = RingeZentrale.DataTable_Ringe
@@ -296,9 +296,9 @@ Partial Public Class frmRingausgabe
                 If ReloadData = True Then RingeBeringer.Reset()
 
                 If IsShowVerlorenBeringer = True Then
-                    RingeBeringer.ModusVerloren = clsRinge.eModusVerloren.NurVerlorene
+                    RingeBeringer.ModusVerloren = clsRinge.eModusVerloren.NurVerloren
                 Else
-                    RingeBeringer.ModusVerloren = clsRinge.eModusVerloren.OhneVerlorene
+                    RingeBeringer.ModusVerloren = clsRinge.eModusVerloren.NurNichtVerloren
                 End If
 
                 DT = RingeBeringer.DataTable_Ringe
@@ -391,11 +391,11 @@ Partial Public Class frmRingausgabe
         PropertyGridBeringer.Items.Add("Ringe gesamt", clsGlobalFunctions.FormatTausendertrennzeichen(rowcount), True, "Ringbestand", "", True)
 
         ' Ringe verwendet
-        rowcount = _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblRinge", "GUID_Beobachter=" & clsGlobalFunctions.FormatGUID(GUID_Beobachter, _App.Database.OLEDBConnection, ",", True) & " AND " & "GUID_Ringserie=" & clsGlobalFunctions.FormatGUID(GUID_Ringserie, _App.Database.OLEDBConnection, ",", True) & " AND " & "ID_Ringverwendung IN (" & clsRingverwendung.eRingverwendung.Ring_verwendet & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
+        rowcount = _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblRinge", "GUID_Beobachter=" & clsGlobalFunctions.FormatGUID(GUID_Beobachter, _App.Database.OLEDBConnection, ",", True) & " AND " & "GUID_Ringserie=" & clsGlobalFunctions.FormatGUID(GUID_Ringserie, _App.Database.OLEDBConnection, ",", True) & " AND " & "ID_Ringverwendung IN (" & clsEnums.eRingverwendung.Verwendet & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
         PropertyGridBeringer.Items.Add("Ringe verwendet", clsGlobalFunctions.FormatTausendertrennzeichen(rowcount), True, "Ringbestand", "", True)
 
         ' Ringe abgeschrieben
-        rowcount = _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblRinge", "GUID_Beobachter=" & clsGlobalFunctions.FormatGUID(GUID_Beobachter, _App.Database.OLEDBConnection, ",", True) & " AND " & "GUID_Ringserie=" & clsGlobalFunctions.FormatGUID(GUID_Ringserie, _App.Database.OLEDBConnection, ",", True) & " AND " & "ID_Ringverwendung IN (" & clsRingverwendung.eRingverwendung.Ring_abgeschrieben & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
+        rowcount = _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblRinge", "GUID_Beobachter=" & clsGlobalFunctions.FormatGUID(GUID_Beobachter, _App.Database.OLEDBConnection, ",", True) & " AND " & "GUID_Ringserie=" & clsGlobalFunctions.FormatGUID(GUID_Ringserie, _App.Database.OLEDBConnection, ",", True) & " AND " & "ID_Ringverwendung IN (" & clsEnums.eRingverwendung.Verloren & ")", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
         PropertyGridBeringer.Items.Add("Ringe abgeschrieben", clsGlobalFunctions.FormatTausendertrennzeichen(rowcount), True, "Ringbestand", "", True)
 
         PropertyGridBeringer.ShowCustomProperties = True

@@ -216,7 +216,7 @@ Partial Public Class frmRingausgabe
         Dim MessageBoxIcon As MessageBoxIcon = MessageBoxIcon.Information
         Dim DoWeitergabeForLoosed As Boolean = False
         Dim GUID_Beobachter_Neu As String = ""
-        Dim oFrmListSearch As New frmListSearch("", "")
+        Dim oFrmListSearch As New NORNERIO.Standard.Components.Forms.DevEx.frmListSearch("", "")
         Dim ID_Beobachter As Integer
 
         If GridGroupingBeringer.Table.SelectedRecords.Count = 0 Then Exit Sub
@@ -245,10 +245,10 @@ Partial Public Class frmRingausgabe
         ' passed to the same ringer.
         ID_Beobachter = _App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_Beobachter", "tblBeobachter", "GUID_Beobachter=" & clsGlobalFunctions.FormatGUID(txtBeringer.Value, _App.Database.OLEDBConnection))
 
-        oFrmListSearch = New frmListSearch("", "")
+        oFrmListSearch = New NORNERIO.Standard.Components.Forms.DevEx.frmListSearch("", "")
         _App.NetObjects.Functions.SetStyle_ListSearch(oFrmListSearch, _App)
         With oFrmListSearch
-            .Datatable = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.tblBeobachter, False, , , "ID_Beobachter <> " & ID_Beobachter)
+            .Datatable = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Beobachter, False, , , "ID_Beobachter <> " & ID_Beobachter)
             .IndexColumn = "GUID_Beobachter"
             .HeaderTitle = "Ringe weitergeben"
             .Text = Application.Version.AppTitle
@@ -361,10 +361,10 @@ Partial Public Class frmRingausgabe
         End If
 
         oBriefEditor.GUID_Beobachter = GUID_Beobachter
-        oTextbaustein = New clsTextbaustein(_App, clsEnums.eBrieftypen.rptRinglisteForEMail, "Betreff")
+        oTextbaustein = New clsTextbaustein(_App, clsEnums.eBrieftypen.EMailRingbestand, "Betreff")
         Betreff = oTextbaustein.Content(oBriefEditor.Adressat.ID_Sprache)
         Betreff = oBriefEditor.UpdateContent(Betreff, oBriefEditor.Adressat.ID_Sprache)
-        oTextbaustein = New clsTextbaustein(_App, clsEnums.eBrieftypen.rptRinglisteForEMail, "Inhalt")
+        oTextbaustein = New clsTextbaustein(_App, clsEnums.eBrieftypen.EMailRingbestand, "Inhalt")
         Inhalt = oTextbaustein.Content(oBriefEditor.Adressat.ID_Sprache)
         Inhalt = oBriefEditor.UpdateContent(Inhalt, oBriefEditor.Adressat.ID_Sprache)
 

@@ -149,7 +149,7 @@ Partial Class frmRingausgabe
         Me.PanelCenter.Location = New System.Drawing.Point(482, 0)
         Me.PanelCenter.Margin = New System.Windows.Forms.Padding(0)
         Me.PanelCenter.Name = "PanelCenter"
-        Me.PanelCenter.PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.PanelLowProfile
+        Me.PanelCenter.PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.PanelClient
         Me.PanelCenter.Size = New System.Drawing.Size(5, 460)
         Me.PanelCenter.TabIndex = 1
         '
@@ -158,7 +158,7 @@ Partial Class frmRingausgabe
         Me.KryptonSeparator.Dock = System.Windows.Forms.DockStyle.Fill
         Me.KryptonSeparator.Location = New System.Drawing.Point(0, 0)
         Me.KryptonSeparator.Name = "KryptonSeparator"
-        Me.KryptonSeparator.SeparatorStyle = ComponentFactory.Krypton.Toolkit.SeparatorStyle.DockingSeparator
+        Me.KryptonSeparator.SeparatorStyle = ComponentFactory.Krypton.Toolkit.SeparatorStyle.LowProfile
         Me.KryptonSeparator.Size = New System.Drawing.Size(5, 460)
         Me.KryptonSeparator.TabIndex = 0
         '
@@ -171,7 +171,7 @@ Partial Class frmRingausgabe
         Me.PanelLeft.Location = New System.Drawing.Point(0, 0)
         Me.PanelLeft.Margin = New System.Windows.Forms.Padding(0)
         Me.PanelLeft.Name = "PanelLeft"
-        Me.PanelLeft.PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.PanelLowProfile
+        Me.PanelLeft.PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.PanelClient
         Me.PanelLeft.Size = New System.Drawing.Size(482, 460)
         Me.PanelLeft.TabIndex = 1
         '
@@ -225,7 +225,7 @@ Partial Class frmRingausgabe
         Me.GridGroupingZentrale.ColumnMinWidth = 100
         Me.GridGroupingZentrale.Dock = System.Windows.Forms.DockStyle.Fill
         Me.GridGroupingZentrale.ExcludeColumns = CType(resources.GetObject("GridGroupingZentrale.ExcludeColumns"), System.Collections.Generic.List(Of String))
-        Me.GridGroupingZentrale.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.SimpleFilter
+        Me.GridGroupingZentrale.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.Simple
         Me.GridGroupingZentrale.InternContextmenuOnHeaders_Enabled = False
         Me.GridGroupingZentrale.InternContextmenuOnHeaders_ShowColumnSchema = False
         Me.GridGroupingZentrale.InternContextmenuOnHeaders_ShowColumnSelector = False
@@ -245,8 +245,8 @@ Partial Class frmRingausgabe
         Me.GridGroupingZentrale.IsUseGridLines = False
         Me.GridGroupingZentrale.IsUseInternColumnRemove = False
         Me.GridGroupingZentrale.IsUseInternColumnSelection = False
-        Me.GridGroupingZentrale.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.f8_25
-        Me.GridGroupingZentrale.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.f13
+        Me.GridGroupingZentrale.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.[Default]
+        Me.GridGroupingZentrale.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.[Default]
         Me.GridGroupingZentrale.Location = New System.Drawing.Point(0, 0)
         Me.GridGroupingZentrale.MaxRowsFilterBar = 50000
         Me.GridGroupingZentrale.MultiSelect = True
@@ -254,7 +254,7 @@ Partial Class frmRingausgabe
         Me.GridGroupingZentrale.RegistryName = ""
         Me.GridGroupingZentrale.RegistryType = ""
         Me.GridGroupingZentrale.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(221, Byte), Integer), CType(CType(252, Byte), Integer))
-        Me.GridGroupingZentrale.ShowCurrentCellBorderBehavior = Syncfusion.Windows.Forms.Grid.GridShowCurrentCellBorder.ForceSolid
+        Me.GridGroupingZentrale.ShowCurrentCellBorderBehavior = Syncfusion.Windows.Forms.Grid.GridShowCurrentCellBorder.AlwaysVisible
         Me.GridGroupingZentrale.Size = New System.Drawing.Size(480, 225)
         Me.GridGroupingZentrale.StandardColumns = CType(resources.GetObject("GridGroupingZentrale.StandardColumns"), System.Collections.Generic.List(Of String))
         Me.GridGroupingZentrale.TabIndex = 0
@@ -274,7 +274,7 @@ Partial Class frmRingausgabe
         Me.KryptonPanelLeft.Location = New System.Drawing.Point(0, 0)
         Me.KryptonPanelLeft.Name = "KryptonPanelLeft"
         Me.KryptonPanelLeft.Padding = New System.Windows.Forms.Padding(0, 5, 0, 0)
-        Me.KryptonPanelLeft.PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.PanelLowProfile
+        Me.KryptonPanelLeft.PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.PanelClient
         Me.KryptonPanelLeft.Size = New System.Drawing.Size(482, 92)
         Me.KryptonPanelLeft.TabIndex = 1
         '
@@ -286,11 +286,11 @@ Partial Class frmRingausgabe
         Me.txtDatum.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtDatum.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtDatum.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtDatum.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.leer
+        Me.txtDatum.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtDatum.ButtonTabStop = False
         Me.txtDatum.ButtonToolTip = "Datum auswählen..."
         Me.txtDatum.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtDatum.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.VorhandeneZeigen
+        Me.txtDatum.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtDatum.ContextMenuInt = Nothing
         Me.txtDatum.DisplayMember = ""
         Me.txtDatum.DisplayText = ""
@@ -332,7 +332,7 @@ Partial Class frmRingausgabe
         Me.txtDatum.TextColor = System.Drawing.Color.Black
         Me.txtDatum.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtDatum.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtDatum.Type = NORNERIO.Standard.Controls.Eingabe.eType.DateTime
+        Me.txtDatum.Type = NORNERIO.Standard.Controls.Eingabe.eType.DatumUhrzeit
         Me.txtDatum.Value = ""
         Me.txtDatum.ValueMember = ""
         '
@@ -345,7 +345,7 @@ Partial Class frmRingausgabe
         Me.txtRingserie.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtRingserie.DataFilter = ""
         Me.txtRingserie.DataTable = Nothing
-        Me.txtRingserie.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.SQL_DataTable
+        Me.txtRingserie.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtRingserie.DisplayMember = ""
         Me.txtRingserie.ExcludeSearchColumns = CType(resources.GetObject("txtRingserie.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtRingserie.InfoText = ""
@@ -391,7 +391,7 @@ Partial Class frmRingausgabe
         Me.txtRingserie.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtRingserie.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtRingserie.Ticks = CType(0, Long)
-        Me.txtRingserie.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.CheckList
+        Me.txtRingserie.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtRingserie.Value = ""
         Me.txtRingserie.ValueMember = ""
         Me.txtRingserie.VisibleColumns = CType(resources.GetObject("txtRingserie.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -406,7 +406,7 @@ Partial Class frmRingausgabe
         Me.txtBeringer.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtBeringer.DataFilter = ""
         Me.txtBeringer.DataTable = Nothing
-        Me.txtBeringer.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.SQL_DataTable
+        Me.txtBeringer.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtBeringer.DisplayMember = ""
         Me.txtBeringer.ExcludeSearchColumns = CType(resources.GetObject("txtBeringer.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtBeringer.InfoText = ""
@@ -452,7 +452,7 @@ Partial Class frmRingausgabe
         Me.txtBeringer.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBeringer.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtBeringer.Ticks = CType(0, Long)
-        Me.txtBeringer.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.CheckList
+        Me.txtBeringer.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtBeringer.Value = ""
         Me.txtBeringer.ValueMember = ""
         Me.txtBeringer.VisibleColumns = CType(resources.GetObject("txtBeringer.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -467,7 +467,7 @@ Partial Class frmRingausgabe
         Me.SimpleFilterBarZentrale.BackColor = System.Drawing.SystemColors.Control
         Me.SimpleFilterBarZentrale.BackgroundColor = System.Drawing.SystemColors.Control
         Me.SimpleFilterBarZentrale.BindingSourceAdditionalFilter = ""
-        Me.SimpleFilterBarZentrale.DBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.MsSQLServer
+        Me.SimpleFilterBarZentrale.DBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
         Me.SimpleFilterBarZentrale.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.SimpleFilterBarZentrale.ExcludeColumns = CType(resources.GetObject("SimpleFilterBarZentrale.ExcludeColumns"), System.Collections.Generic.List(Of String))
         Me.SimpleFilterBarZentrale.FieldCaptions = CType(resources.GetObject("SimpleFilterBarZentrale.FieldCaptions"), System.Collections.Generic.Dictionary(Of String, String))
@@ -488,7 +488,7 @@ Partial Class frmRingausgabe
         Me.SimpleFilterBarZentrale.ShowFieldSelector = True
         Me.SimpleFilterBarZentrale.Size = New System.Drawing.Size(482, 95)
         Me.SimpleFilterBarZentrale.TabIndex = 2
-        Me.SimpleFilterBarZentrale.WildCardModus = NORNERIO.Standard.Controls.SimpleFilterBar.eWildCardModus.beginntMitContains
+        Me.SimpleFilterBarZentrale.WildCardModus = NORNERIO.Standard.Controls.SimpleFilterBar.eWildCardModus.VornUndHinten
         '
         'PanelRight
         '
@@ -499,7 +499,7 @@ Partial Class frmRingausgabe
         Me.PanelRight.Location = New System.Drawing.Point(487, 0)
         Me.PanelRight.Margin = New System.Windows.Forms.Padding(0)
         Me.PanelRight.Name = "PanelRight"
-        Me.PanelRight.PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.PanelLowProfile
+        Me.PanelRight.PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.PanelClient
         Me.PanelRight.Size = New System.Drawing.Size(483, 460)
         Me.PanelRight.TabIndex = 0
         '
@@ -554,7 +554,7 @@ Partial Class frmRingausgabe
         Me.GridGroupingBeringer.ColumnMinWidth = 100
         Me.GridGroupingBeringer.Dock = System.Windows.Forms.DockStyle.Fill
         Me.GridGroupingBeringer.ExcludeColumns = CType(resources.GetObject("GridGroupingBeringer.ExcludeColumns"), System.Collections.Generic.List(Of String))
-        Me.GridGroupingBeringer.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.SimpleFilter
+        Me.GridGroupingBeringer.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.Simple
         Me.GridGroupingBeringer.InternContextmenuOnHeaders_Enabled = False
         Me.GridGroupingBeringer.InternContextmenuOnHeaders_ShowColumnSchema = False
         Me.GridGroupingBeringer.InternContextmenuOnHeaders_ShowColumnSelector = False
@@ -574,8 +574,8 @@ Partial Class frmRingausgabe
         Me.GridGroupingBeringer.IsUseGridLines = False
         Me.GridGroupingBeringer.IsUseInternColumnRemove = False
         Me.GridGroupingBeringer.IsUseInternColumnSelection = False
-        Me.GridGroupingBeringer.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.f8_25
-        Me.GridGroupingBeringer.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.f13
+        Me.GridGroupingBeringer.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.[Default]
+        Me.GridGroupingBeringer.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.[Default]
         Me.GridGroupingBeringer.Location = New System.Drawing.Point(0, 0)
         Me.GridGroupingBeringer.MaxRowsFilterBar = 50000
         Me.GridGroupingBeringer.MultiSelect = True
@@ -583,7 +583,7 @@ Partial Class frmRingausgabe
         Me.GridGroupingBeringer.RegistryName = ""
         Me.GridGroupingBeringer.RegistryType = ""
         Me.GridGroupingBeringer.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(221, Byte), Integer), CType(CType(252, Byte), Integer))
-        Me.GridGroupingBeringer.ShowCurrentCellBorderBehavior = Syncfusion.Windows.Forms.Grid.GridShowCurrentCellBorder.ForceSolid
+        Me.GridGroupingBeringer.ShowCurrentCellBorderBehavior = Syncfusion.Windows.Forms.Grid.GridShowCurrentCellBorder.AlwaysVisible
         Me.GridGroupingBeringer.Size = New System.Drawing.Size(481, 225)
         Me.GridGroupingBeringer.StandardColumns = CType(resources.GetObject("GridGroupingBeringer.StandardColumns"), System.Collections.Generic.List(Of String))
         Me.GridGroupingBeringer.TabIndex = 0
@@ -645,7 +645,7 @@ Partial Class frmRingausgabe
         Me.SimpleFilterBarBeringer.BackColor = System.Drawing.SystemColors.Control
         Me.SimpleFilterBarBeringer.BackgroundColor = System.Drawing.SystemColors.Control
         Me.SimpleFilterBarBeringer.BindingSourceAdditionalFilter = ""
-        Me.SimpleFilterBarBeringer.DBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.MsSQLServer
+        Me.SimpleFilterBarBeringer.DBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
         Me.SimpleFilterBarBeringer.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.SimpleFilterBarBeringer.ExcludeColumns = CType(resources.GetObject("SimpleFilterBarBeringer.ExcludeColumns"), System.Collections.Generic.List(Of String))
         Me.SimpleFilterBarBeringer.FieldCaptions = CType(resources.GetObject("SimpleFilterBarBeringer.FieldCaptions"), System.Collections.Generic.Dictionary(Of String, String))
@@ -666,7 +666,7 @@ Partial Class frmRingausgabe
         Me.SimpleFilterBarBeringer.ShowFieldSelector = True
         Me.SimpleFilterBarBeringer.Size = New System.Drawing.Size(483, 95)
         Me.SimpleFilterBarBeringer.TabIndex = 3
-        Me.SimpleFilterBarBeringer.WildCardModus = NORNERIO.Standard.Controls.SimpleFilterBar.eWildCardModus.beginntMitContains
+        Me.SimpleFilterBarBeringer.WildCardModus = NORNERIO.Standard.Controls.SimpleFilterBar.eWildCardModus.VornUndHinten
         '
         'PanelMain
         '
@@ -674,7 +674,7 @@ Partial Class frmRingausgabe
         Me.PanelMain.Dock = System.Windows.Forms.DockStyle.Fill
         Me.PanelMain.Location = New System.Drawing.Point(0, 146)
         Me.PanelMain.Name = "PanelMain"
-        Me.PanelMain.PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.PanelLowProfile
+        Me.PanelMain.PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.PanelClient
         Me.PanelMain.Size = New System.Drawing.Size(970, 460)
         Me.PanelMain.TabIndex = 21
         '

@@ -53,7 +53,7 @@ Public Class frmRingbestand
             With Ringserie.Ringe
                 ' Spezielle Einstellungen
                 .ID_AddIn = BaseClasses.clsEnums.eAddInType.BirdBase
-                .Modus = BaseClasses.clsRinge.eModus.alleBeobachter_nicht_zugeordneteRinge
+                .Modus = BaseClasses.clsRinge.eModus.Ringserie
                 .GUID_Ringserie = GUID_Ringserie
                 .MaxRows = 25000    ' Begrenzung der Maximalanzahl
             End With

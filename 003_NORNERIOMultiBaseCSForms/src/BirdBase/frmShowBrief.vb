@@ -185,7 +185,7 @@ Public Class frmShowBrief
             sRingnummerText = ""
             ' Only observer letters add the ringer code to the generated file name; for all other
             ' letter types that part stays empty.
-            If (oBrief.ID_Brieftyp = tBriefType.Brief_beobachter) Then
+            If (oBrief.ID_Brieftyp = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eBrieftypen.Beringerbrief) Then
                 Dim oBeobachter As clsBeobachter = New clsBeobachter(_App, oBrief.GUID_Beobachter)
                 sRingnummerText = oBeobachter.Code_Beringer
             End If

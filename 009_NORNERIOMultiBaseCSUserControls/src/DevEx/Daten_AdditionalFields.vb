@@ -234,15 +234,15 @@ Public Class Daten_AdditionalFields
     _ContextMenu = _MenuHelfer.AddContextMenu(Me.LayoutMain)
 
     'Weitere Eingabefelder
-    _MenuHelfer.AddContextMenuCheckItem(clsEnums.eMenuConstants.ViewFieldsAdditionalDurchgang.ToString, clsEnums.eMenuConstants.ViewFieldsAdditionalDurchgang, Optionen.ViewControlSettingsAdditionalFields.IsDurchgang, "Durchgang ein- oder ausblenden", False, AddressOf Menu_Clicked)
-    _MenuHelfer.AddContextMenuCheckItem(clsEnums.eMenuConstants.ViewFieldsAdditionalGeprueftAm.ToString, clsEnums.eMenuConstants.ViewFieldsAdditionalGeprueftAm, Optionen.ViewControlSettingsAdditionalFields.IsGeprueftAm, "Geprüft am ein- oder ausblenden", False, AddressOf Menu_Clicked)
-    _MenuHelfer.AddContextMenuCheckItem(clsEnums.eMenuConstants.ViewFieldsAdditionalGeprueftVon.ToString, clsEnums.eMenuConstants.ViewFieldsAdditionalGeprueftVon, Optionen.ViewControlSettingsAdditionalFields.IsGeprueftVon, "Geprüft von ein- oder ausblenden", False, AddressOf Menu_Clicked)
-    _MenuHelfer.AddContextMenuCheckItem(clsEnums.eMenuConstants.ViewFieldsAdditionalGeprueftInfo.ToString, clsEnums.eMenuConstants.ViewFieldsAdditionalGeprueftInfo, Optionen.ViewControlSettingsAdditionalFields.IsGeprueftInfo, "Geprüft (Info) ein- oder ausblenden", False, AddressOf Menu_Clicked)
-    _MenuHelfer.AddContextMenuCheckItem(clsEnums.eMenuConstants.ViewFieldsAdditionalMasse.ToString, clsEnums.eMenuConstants.ViewFieldsAdditionalMasse, Optionen.ViewControlSettingsAdditionalFields.IsMasse, "Gewicht ein- oder ausblenden", False, AddressOf Menu_Clicked)
-    _MenuHelfer.AddContextMenuCheckItem(clsEnums.eMenuConstants.ViewFieldsAdditionalLenUnderarm.ToString, clsEnums.eMenuConstants.ViewFieldsAdditionalLenUnderarm, Optionen.ViewControlSettingsAdditionalFields.IsLenUnterarm, "Länge Unterarm ein- oder ausblenden", False, AddressOf Menu_Clicked)
-    _MenuHelfer.AddContextMenuCheckItem(clsEnums.eMenuConstants.ViewFieldsAdditionalLen5Finger.ToString, clsEnums.eMenuConstants.ViewFieldsAdditionalLen5Finger, Optionen.ViewControlSettingsAdditionalFields.IsLen5Finger, "Länge 5. Finger ein- oder ausblenden", False, AddressOf Menu_Clicked)
-    _MenuHelfer.AddContextMenuCheckItem(clsEnums.eMenuConstants.ViewFieldsAdditionalLenDaumen.ToString, clsEnums.eMenuConstants.ViewFieldsAdditionalLenDaumen, Optionen.ViewControlSettingsAdditionalFields.IsLenDaumen, "Länge Daumen ein- oder ausblenden", False, AddressOf Menu_Clicked)
-    _MenuHelfer.AddContextMenuCheckItem(clsEnums.eMenuConstants.ViewFieldsAdditionalMerkmal.ToString, clsEnums.eMenuConstants.ViewFieldsAdditionalMerkmal, Optionen.ViewControlSettingsAdditionalFields.IsMerkmal, "Merkmal ein- oder ausblenden", False, AddressOf Menu_Clicked)
+    _MenuHelfer.AddContextMenuCheckItem(clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Durchgang.ToString, clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Durchgang, Optionen.ViewControlSettingsAdditionalFields.IsDurchgang, "Durchgang ein- oder ausblenden", False, AddressOf Menu_Clicked)
+    _MenuHelfer.AddContextMenuCheckItem(clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_GeprueftAm.ToString, clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_GeprueftAm, Optionen.ViewControlSettingsAdditionalFields.IsGeprueftAm, "Geprüft am ein- oder ausblenden", False, AddressOf Menu_Clicked)
+    _MenuHelfer.AddContextMenuCheckItem(clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_GeprueftVon.ToString, clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_GeprueftVon, Optionen.ViewControlSettingsAdditionalFields.IsGeprueftVon, "Geprüft von ein- oder ausblenden", False, AddressOf Menu_Clicked)
+    _MenuHelfer.AddContextMenuCheckItem(clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_GeprueftInfo.ToString, clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_GeprueftInfo, Optionen.ViewControlSettingsAdditionalFields.IsGeprueftInfo, "Geprüft (Info) ein- oder ausblenden", False, AddressOf Menu_Clicked)
+    _MenuHelfer.AddContextMenuCheckItem(clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Masse.ToString, clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Masse, Optionen.ViewControlSettingsAdditionalFields.IsMasse, "Gewicht ein- oder ausblenden", False, AddressOf Menu_Clicked)
+    _MenuHelfer.AddContextMenuCheckItem(clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_LenUnterarm.ToString, clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_LenUnterarm, Optionen.ViewControlSettingsAdditionalFields.IsLenUnterarm, "Länge Unterarm ein- oder ausblenden", False, AddressOf Menu_Clicked)
+    _MenuHelfer.AddContextMenuCheckItem(clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Len5Finger.ToString, clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Len5Finger, Optionen.ViewControlSettingsAdditionalFields.IsLen5Finger, "Länge 5. Finger ein- oder ausblenden", False, AddressOf Menu_Clicked)
+    _MenuHelfer.AddContextMenuCheckItem(clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_LenDaumen.ToString, clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_LenDaumen, Optionen.ViewControlSettingsAdditionalFields.IsLenDaumen, "Länge Daumen ein- oder ausblenden", False, AddressOf Menu_Clicked)
+    _MenuHelfer.AddContextMenuCheckItem(clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Merkmal.ToString, clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Merkmal, Optionen.ViewControlSettingsAdditionalFields.IsMerkmal, "Merkmal ein- oder ausblenden", False, AddressOf Menu_Clicked)
 
   End Sub
 
@@ -267,15 +267,15 @@ Public Class Daten_AdditionalFields
 
   Private Sub RefreshMenuChecks()
 
-    SetMenuCheck(clsEnums.eMenuConstants.ViewFieldsAdditionalDurchgang, Optionen.ViewControlSettingsAdditionalFields.IsDurchgang)
-    SetMenuCheck(clsEnums.eMenuConstants.ViewFieldsAdditionalGeprueftAm, Optionen.ViewControlSettingsAdditionalFields.IsGeprueftAm)
-    SetMenuCheck(clsEnums.eMenuConstants.ViewFieldsAdditionalGeprueftVon, Optionen.ViewControlSettingsAdditionalFields.IsGeprueftVon)
-    SetMenuCheck(clsEnums.eMenuConstants.ViewFieldsAdditionalGeprueftInfo, Optionen.ViewControlSettingsAdditionalFields.IsGeprueftInfo)
-    SetMenuCheck(clsEnums.eMenuConstants.ViewFieldsAdditionalMasse, Optionen.ViewControlSettingsAdditionalFields.IsMasse)
-    SetMenuCheck(clsEnums.eMenuConstants.ViewFieldsAdditionalLenUnderarm, Optionen.ViewControlSettingsAdditionalFields.IsLenUnterarm)
-    SetMenuCheck(clsEnums.eMenuConstants.ViewFieldsAdditionalLen5Finger, Optionen.ViewControlSettingsAdditionalFields.IsLen5Finger)
-    SetMenuCheck(clsEnums.eMenuConstants.ViewFieldsAdditionalLenDaumen, Optionen.ViewControlSettingsAdditionalFields.IsLenDaumen)
-    SetMenuCheck(clsEnums.eMenuConstants.ViewFieldsAdditionalMerkmal, Optionen.ViewControlSettingsAdditionalFields.IsMerkmal)
+    SetMenuCheck(clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Durchgang, Optionen.ViewControlSettingsAdditionalFields.IsDurchgang)
+    SetMenuCheck(clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_GeprueftAm, Optionen.ViewControlSettingsAdditionalFields.IsGeprueftAm)
+    SetMenuCheck(clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_GeprueftVon, Optionen.ViewControlSettingsAdditionalFields.IsGeprueftVon)
+    SetMenuCheck(clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_GeprueftInfo, Optionen.ViewControlSettingsAdditionalFields.IsGeprueftInfo)
+    SetMenuCheck(clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Masse, Optionen.ViewControlSettingsAdditionalFields.IsMasse)
+    SetMenuCheck(clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_LenUnterarm, Optionen.ViewControlSettingsAdditionalFields.IsLenUnterarm)
+    SetMenuCheck(clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Len5Finger, Optionen.ViewControlSettingsAdditionalFields.IsLen5Finger)
+    SetMenuCheck(clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_LenDaumen, Optionen.ViewControlSettingsAdditionalFields.IsLenDaumen)
+    SetMenuCheck(clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Merkmal, Optionen.ViewControlSettingsAdditionalFields.IsMerkmal)
 
   End Sub
 
@@ -305,15 +305,15 @@ Public Class Daten_AdditionalFields
 
     Select Case nMenu
 
-      Case clsEnums.eMenuConstants.ViewFieldsAdditionalLen5Finger,
-           clsEnums.eMenuConstants.ViewFieldsAdditionalLenDaumen,
-           clsEnums.eMenuConstants.ViewFieldsAdditionalLenUnderarm,
-           clsEnums.eMenuConstants.ViewFieldsAdditionalMasse,
-           clsEnums.eMenuConstants.ViewFieldsAdditionalDurchgang,
-           clsEnums.eMenuConstants.ViewFieldsAdditionalGeprueftAm,
-           clsEnums.eMenuConstants.ViewFieldsAdditionalGeprueftVon,
-           clsEnums.eMenuConstants.ViewFieldsAdditionalGeprueftInfo,
-           clsEnums.eMenuConstants.ViewFieldsAdditionalMerkmal
+      Case clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Len5Finger,
+           clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_LenDaumen,
+           clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_LenUnterarm,
+           clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Masse,
+           clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Durchgang,
+           clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_GeprueftAm,
+           clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_GeprueftVon,
+           clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_GeprueftInfo,
+           clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Merkmal
         ChangeFieldsVisible(CInt(oMenuItem.Tag))
 
     End Select
@@ -328,15 +328,15 @@ Public Class Daten_AdditionalFields
 
     Select Case nField
 
-      Case clsEnums.eMenuConstants.ViewFieldsAdditionalLen5Finger : Optionen.ViewControlSettingsAdditionalFields.IsLen5Finger = Not Optionen.ViewControlSettingsAdditionalFields.IsLen5Finger
-      Case clsEnums.eMenuConstants.ViewFieldsAdditionalLenDaumen : Optionen.ViewControlSettingsAdditionalFields.IsLenDaumen = Not Optionen.ViewControlSettingsAdditionalFields.IsLenDaumen
-      Case clsEnums.eMenuConstants.ViewFieldsAdditionalLenUnderarm : Optionen.ViewControlSettingsAdditionalFields.IsLenUnterarm = Not Optionen.ViewControlSettingsAdditionalFields.IsLenUnterarm
-      Case clsEnums.eMenuConstants.ViewFieldsAdditionalMasse : Optionen.ViewControlSettingsAdditionalFields.IsMasse = Not Optionen.ViewControlSettingsAdditionalFields.IsMasse
-      Case clsEnums.eMenuConstants.ViewFieldsAdditionalGeprueftAm : Optionen.ViewControlSettingsAdditionalFields.IsGeprueftAm = Not Optionen.ViewControlSettingsAdditionalFields.IsGeprueftAm
-      Case clsEnums.eMenuConstants.ViewFieldsAdditionalGeprueftVon : Optionen.ViewControlSettingsAdditionalFields.IsGeprueftVon = Not Optionen.ViewControlSettingsAdditionalFields.IsGeprueftVon
-      Case clsEnums.eMenuConstants.ViewFieldsAdditionalGeprueftInfo : Optionen.ViewControlSettingsAdditionalFields.IsGeprueftInfo = Not Optionen.ViewControlSettingsAdditionalFields.IsGeprueftInfo
-      Case clsEnums.eMenuConstants.ViewFieldsAdditionalMerkmal : Optionen.ViewControlSettingsAdditionalFields.IsMerkmal = Not Optionen.ViewControlSettingsAdditionalFields.IsMerkmal
-      Case clsEnums.eMenuConstants.ViewFieldsAdditionalDurchgang : Optionen.ViewControlSettingsAdditionalFields.IsDurchgang = Not Optionen.ViewControlSettingsAdditionalFields.IsDurchgang
+      Case clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Len5Finger : Optionen.ViewControlSettingsAdditionalFields.IsLen5Finger = Not Optionen.ViewControlSettingsAdditionalFields.IsLen5Finger
+      Case clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_LenDaumen : Optionen.ViewControlSettingsAdditionalFields.IsLenDaumen = Not Optionen.ViewControlSettingsAdditionalFields.IsLenDaumen
+      Case clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_LenUnterarm : Optionen.ViewControlSettingsAdditionalFields.IsLenUnterarm = Not Optionen.ViewControlSettingsAdditionalFields.IsLenUnterarm
+      Case clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Masse : Optionen.ViewControlSettingsAdditionalFields.IsMasse = Not Optionen.ViewControlSettingsAdditionalFields.IsMasse
+      Case clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_GeprueftAm : Optionen.ViewControlSettingsAdditionalFields.IsGeprueftAm = Not Optionen.ViewControlSettingsAdditionalFields.IsGeprueftAm
+      Case clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_GeprueftVon : Optionen.ViewControlSettingsAdditionalFields.IsGeprueftVon = Not Optionen.ViewControlSettingsAdditionalFields.IsGeprueftVon
+      Case clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_GeprueftInfo : Optionen.ViewControlSettingsAdditionalFields.IsGeprueftInfo = Not Optionen.ViewControlSettingsAdditionalFields.IsGeprueftInfo
+      Case clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Merkmal : Optionen.ViewControlSettingsAdditionalFields.IsMerkmal = Not Optionen.ViewControlSettingsAdditionalFields.IsMerkmal
+      Case clsEnums.eMenuConstants.cMenu_Sichtbarkeit_Fields_Eingabe_Durchgang : Optionen.ViewControlSettingsAdditionalFields.IsDurchgang = Not Optionen.ViewControlSettingsAdditionalFields.IsDurchgang
       Case Else : Return
     End Select
 
@@ -377,7 +377,7 @@ Public Class Daten_AdditionalFields
 
     ' Refreshes the reviewer dataset and drops the cached list before Clear calls CheckCombo.
     If ReloadCombos Then
-      _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.ComboDatasetTypGeprueftVon)
+      _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Beobachter)
       txtGeprueftVon.ClearDataTable()
     End If
 
@@ -506,30 +506,30 @@ Public Class Daten_AdditionalFields
       ' The list is rebuilt when there is none yet or when the dataset has changed since the
       ' stored Ticks. Otherwise only the values added earlier are removed. Or evaluates both
       ' operands.
-      If txtGeprueftVon.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.ComboDatasetTypDatenErfasser, txtGeprueftVon.Ticks) Then
+      If txtGeprueftVon.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.Beobachter, txtGeprueftVon.Ticks) Then
         sFields.Clear()
-        sFields.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.ComboDatasetTypDatenErfasser))
+        sFields.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter))
 
         With txtGeprueftVon
           .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
           .OwnerForm = ParentForm
-          .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.ComboDatasetTypDatenErfasser, True, 0), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.ComboDatasetTypDatenErfasser), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.ComboDatasetTypDatenErfasser), sFields)
+          .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Beobachter, True, 0), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter), sFields)
         End With
 
       Else
-        _App.NetObjects.ComboBoxDatasets.ClearValues(txtGeprueftVon.DataTable, clsComboBoxDatasets.eComboDatasetTyp.ComboDatasetTypDatenErfasser)
+        _App.NetObjects.ComboBoxDatasets.ClearValues(txtGeprueftVon.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beobachter)
       End If
 
       ' Adds the current value to the list when it is missing, so it can still be set as Value.
-      If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtGeprueftVon.DataTable, clsComboBoxDatasets.eComboDatasetTyp.ComboDatasetTypDatenErfasser, sValue) Then
-        _App.NetObjects.ComboBoxDatasets.AddValue(txtGeprueftVon.DataTable, clsComboBoxDatasets.eComboDatasetTyp.ComboDatasetTypDatenErfasser, sValue)
+      If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtGeprueftVon.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beobachter, sValue) Then
+        _App.NetObjects.ComboBoxDatasets.AddValue(txtGeprueftVon.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beobachter, sValue)
       End If
 
       If txtGeprueftVon.MustRefresh Then txtGeprueftVon.Refresh()
 
       txtGeprueftVon.Value = sValue
       ' Stores the dataset ticks that the check above compares against on the next call.
-      txtGeprueftVon.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(clsComboBoxDatasets.eComboDatasetTyp.ComboDatasetTypDatenErfasser)
+      txtGeprueftVon.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(clsComboBoxDatasets.eComboDatasetTyp.Beobachter)
 
     End If
 

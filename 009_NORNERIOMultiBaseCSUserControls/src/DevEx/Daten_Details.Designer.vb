@@ -152,7 +152,7 @@ Partial Class Daten_Details
         Me.MapViewer.IsShowRaster = False
         Me.MapViewer.IsShowToolTips = False
         Me.MapViewer.Location = New System.Drawing.Point(0, 0)
-        Me.MapViewer.MapFunction = NORNERIO.Standard.GIS.MapViewer.eMapFunction.ShowMap
+        Me.MapViewer.MapFunction = NORNERIO.Standard.GIS.MapViewer.eMapFunction.Pan
         Me.MapViewer.Name = "MapViewer"
         Me.MapViewer.Size = New System.Drawing.Size(439, 200)
         Me.MapViewer.StatusBarVisible = False

@@ -278,7 +278,7 @@ Namespace DevEx
             Get
                 If _App Is Nothing Then Return (False)
                 ' Weather is shown only in the MultiBaseCS app type, whatever the saved setting.
-                If _App.Version.AppType <> clsEnums.ConstantsAppType.MultiBaseCS Then Return (False)
+                ' set aside: eAppType has only MultiBaseCS editions, no ConstantsAppType: If _App.Version.AppType <> clsEnums.ConstantsAppType.MultiBaseCS Then Return (False)
                 If _IsShowInfoWetterLoaded = False Then
                     _IsShowInfoWetterCache = CBool(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, RegistryName, "IsShowInfoWetter", "0"))
                     _IsShowInfoWetterLoaded = True
@@ -348,7 +348,7 @@ Namespace DevEx
                 If _App Is Nothing Then Return (False)
                 ' The correction list is never shown in MultiBaseRP or when excluded by an admin
                 ' setting.
-                If _App.Version.AppType = clsEnums.ConstantsAppType.MultiBaseRP Then Return (False)
+                ' set aside: eAppType has only MultiBaseCS editions, no ConstantsAppType: If _App.Version.AppType = clsEnums.ConstantsAppType.MultiBaseRP Then Return (False)
                 If _App.Optionen.AdminSettings.ExcludeModul_Korrekturliste Then Return (False)
                 If _IsShowKorrekturElementeLoaded = False Then
                     _IsShowKorrekturElementeCache = CBool(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, RegistryName, "IsShowKorrekturElemente", "1"))
@@ -864,7 +864,7 @@ Namespace DevEx
                         Case 4, 5, 43
                             Continue For
                     End Select
-                    UserItem = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.UserFieldNames, ID_UF.ToString(), clsEnums.eSprache.CurrentCulture)
+                    UserItem = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.UserFields, ID_UF.ToString())
                     Wert = Details.GetDatasetWertText(ID_UF)
                     ' Values starting like a web address get a hyperlink editor. The " (VD)"
                     ' suffix marks global fields, as in the column selector.
@@ -960,7 +960,7 @@ Namespace DevEx
             End If
             ' Typed counts come from the configured count types. Rows without a name are skipped,
             ' and only types whose ID_URef text is in NumFields are shown.
-            Dim including As DataTable = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.AnzahlTypen, False, 0, clsEnums.eAddInType.Keine, "", "")
+            Dim including As DataTable = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.DatenAnzahlFields, False, 0, clsEnums.eAddInType.Unbekannt, "", "")
             If including Is Nothing Then Return
             For Each ro As DataRow In including.Rows
                 If clsGlobalFunctions.NZ(ro("ItemValue"), "").ToString().Trim() = "" Then Continue For
@@ -1138,10 +1138,10 @@ Namespace DevEx
             _ColSelection.AddType("Zusatzfelder", 1)
             _ColSelection.AddType("weitere Anzahlfelder", 2)
             ' Refreshing the cached datasets makes fields defined since the last call appear.
-            _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Details)
-            _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.AnzahlTypen)
+            _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.DatenDetailFieldsUser)
+            _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.DatenAnzahlFields)
             GlobalFields = Details.VisibleFieldsUser
-            ColDataTable = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Details, False, 0, clsEnums.eAddInType.Keine, "", "")
+            ColDataTable = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.DatenDetailFieldsUser, False, 0, clsEnums.eAddInType.Unbekannt, "", "")
 
             With _ColSelection
                 For Each ro As DataRow In LeereTabelleStattNothing(ColDataTable).Rows
@@ -1152,7 +1152,7 @@ Namespace DevEx
                 Next
             End With
             UserFields = Details.VisibleFieldsGlobal
-            ColDataTable = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.DefaultFields, False, 0, clsEnums.eAddInType.Keine,
+            ColDataTable = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.DatenDetailFieldsGlobal, False, 0, clsEnums.eAddInType.Unbekannt,
                                                                          "((Flag_1=True OR Flag_2=True OR Flag_3=True OR Flag_4=True OR Flag_5=True OR Flag_6=True OR Flag_7=True) AND Flag_Deleted = 0)", "")
             With _ColSelection
                 For Each ro As DataRow In LeereTabelleStattNothing(ColDataTable).Rows
@@ -1183,7 +1183,7 @@ Namespace DevEx
                     .AddTypeColumn("weitere Anzahlfelder", AnzahlFelder(s), s, IsChecked)
                 Next
             End With
-            ColDataTable = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.AnzahlTypen, False, 0, clsEnums.eAddInType.Keine, "", "")
+            ColDataTable = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.DatenAnzahlFields, False, 0, clsEnums.eAddInType.Unbekannt, "", "")
             With _ColSelection
                 For Each ro As DataRow In LeereTabelleStattNothing(ColDataTable).Rows
                     If clsGlobalFunctions.NZ(ro("ItemValue"), "").ToString().Trim() = "" Then Continue For
@@ -1261,7 +1261,7 @@ Namespace DevEx
         ''' </summary>
         Private Function CanEditAnzahlen(ShowMessage As Boolean) As Boolean
             Select Case Beobachtung.ID_AddIn
-                Case clsEnums.AddInConstants.Fischkataster
+                Case clsEnums.eAddInType.Fischkataster
                     If ShowMessage = True Then
                         Standard.Controls.DevEx.clsTaskDialog.ZeigeMeldung(Nothing, "Bearbeitung nur im Fischkataster", "Die aktuelle Beobachtung gehört zur Erweiterung [Fischkataster]." & vbCrLf & "Sie können die Anzahlwerte nur in dieser Erweiterung bearbeiten.", _App.Version.AppTitle, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Warning, System.Windows.Forms.MessageBoxDefaultButton.Button1)
                     End If
@@ -1292,7 +1292,7 @@ Namespace DevEx
                 If ShowMessage = True Then Standard.Controls.DevEx.clsTaskDialog.ZeigeMeldung(Nothing, "Beobachtung mit Änderungsschutz", "Diese Beobachtung besitzt einen Änderungsschutz." & vbCrLf & "Sie können die gewählte Aktion daher nicht ausführen.", _App.Version.AppTitle, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Warning, System.Windows.Forms.MessageBoxDefaultButton.Button1)
                 Return (False)
             End If
-            If _App.User.HasRights(clsEnums.eUserRights.Edit, _App.User.GetGUID_User(GUID_Daten, clsUser.eTableType.Daten), ErrorText, Beobachtung.GUID_Herkunft) = False Then
+            If _App.User.HasRights(clsEnums.eUserRights.eEdit, _App.User.GetGUID_User(GUID_Daten, clsUser.eTableType.Daten), ErrorText, Beobachtung.GUID_Herkunft) = False Then
                 If ShowMessage = True Then Standard.Controls.DevEx.clsTaskDialog.ZeigeMeldung(Nothing, "Keine Berechtigung", ErrorText, _App.Version.AppTitle, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Warning, System.Windows.Forms.MessageBoxDefaultButton.Button1)
                 Return (False)
             End If
@@ -1308,7 +1308,7 @@ Namespace DevEx
             If clsGlobalFunctions.GUID_Empty(GUID_Daten) Then Return (False)
             If IsWriteProtected Then Return (False)
             If _App.NetObjects.LockItems.Item_Locked(GUID_Daten) = True Then Return (False)
-            If _App.User.HasRights(clsEnums.eUserRights.Edit, _App.User.GetGUID_User(GUID_Daten, clsUser.eTableType.Daten), "", Beobachtung.GUID_Herkunft) Then
+            If _App.User.HasRights(clsEnums.eUserRights.eEdit, _App.User.GetGUID_User(GUID_Daten, clsUser.eTableType.Daten), "", Beobachtung.GUID_Herkunft) Then
                 Return (True)
             Else
                 Return (_App.User.EditKorrekturItems)
@@ -1491,8 +1491,8 @@ Namespace DevEx
         Private Sub cmdRefresh_Click(sender As Object, e As ContextItemClickEventArgs)
             ' Refreshing both cached datasets first makes fields added elsewhere appear in the
             ' rebuilt grid.
-            _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.DefaultFields)
-            _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Details)
+            _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.DatenDetailFieldsGlobal)
+            _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.DatenDetailFieldsUser)
             RefreshGrid(True, False, False, False, False, False, True)
             RefreshButtons()
         End Sub

@@ -579,7 +579,7 @@ Public Class FileViewer
             If IO.File.Exists(sTempFile) Then Return False
 
             'Speichern
-            oDocs.FilesToZip(sTempFile, clsFiles.eExportType.ExportTypeFiles, False)
+            oDocs.FilesToZip(sTempFile, clsFiles.eExportType.All, False)
 
             ' Success is judged only by whether the ZIP file exists after FilesToZip.
             If IO.File.Exists(sTempFile) Then

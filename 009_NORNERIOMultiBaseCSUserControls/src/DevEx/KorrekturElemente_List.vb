@@ -558,7 +558,7 @@ Public Class KorrekturElemente_List
     End Sub
 
     Private Sub PrepareFilter()
-        Dim Bar As SimpleFilterBar
+        Dim Bar As NORNERIO.Standard.Controls.DevEx.SimpleFilterBar
 
         Bar = SimpleFilterBar
 

@@ -52,7 +52,7 @@ Partial Class SearchPlaces
         LayoutMain.Dock = System.Windows.Forms.DockStyle.Fill
         LayoutMain.Location = New System.Drawing.Point(0, 0)
         LayoutMain.Name = "LayoutMain"
-        LayoutMain.OptionsView.RoundedPanelIntegrationMode = DevExpress.XtraLayout.RoundedPanelIntegrationMode.DefaultView
+        LayoutMain.OptionsView.RoundedPanelIntegrationMode = DevExpress.XtraLayout.RoundedPanelIntegrationMode.Default
         LayoutMain.Root = Root
         LayoutMain.Size = New System.Drawing.Size(261, 404)
         LayoutMain.TabIndex = 0
@@ -101,7 +101,7 @@ Partial Class SearchPlaces
         DataGridView.IsUseGridLines = True
         DataGridView.IsUseInternColumnRemove = False
         DataGridView.IsUseInternColumnSelection = False
-        DataGridView.ListItemFont = NORNERIO.Standard.Controls.DevEx.GridEx.eListItemFont.Small
+        DataGridView.ListItemFont = NORNERIO.Standard.Controls.DevEx.GridEx.eListItemFont.MicrosoftSansSerif
         DataGridView.ListItemSize = NORNERIO.Standard.Controls.DevEx.GridEx.eListItemSize.Small
         DataGridView.Location = New System.Drawing.Point(2, 24)
         DataGridView.MaxRowsFilterBar = 50000
@@ -166,7 +166,7 @@ Partial Class SearchPlaces
         DataGridViewWorld.IsUseGridLines = True
         DataGridViewWorld.IsUseInternColumnRemove = False
         DataGridViewWorld.IsUseInternColumnSelection = False
-        DataGridViewWorld.ListItemFont = NORNERIO.Standard.Controls.DevEx.GridEx.eListItemFont.Small
+        DataGridViewWorld.ListItemFont = NORNERIO.Standard.Controls.DevEx.GridEx.eListItemFont.MicrosoftSansSerif
         DataGridViewWorld.ListItemSize = NORNERIO.Standard.Controls.DevEx.GridEx.eListItemSize.Small
         DataGridViewWorld.Location = New System.Drawing.Point(2, 214)
         DataGridViewWorld.MaxRowsFilterBar = 50000

@@ -401,7 +401,7 @@ Public Class SearchPlaces
                     DataGridView.ZeileAuswaehlen(mR)
                 End If
 
-                DataGridView.EndUpdate()
+                DataGridView.EndUpdate(True)
                 If DataGridView.AnzahlZeilen > 0 Then
                     DataGridView.ZuZeileScrollen(mR)
                 End If
@@ -430,7 +430,7 @@ Public Class SearchPlaces
                     DataGridViewWorld.ListItemFont = _App.Optionen.ViewSettings.ListItemFont
                     DataGridViewWorld.SetDataSource(_DataTable_Orte_Weltweit)
                     Call TrefferMelden(DataGridViewWorld, "")
-                    DataGridViewWorld.EndUpdate()
+                    DataGridViewWorld.EndUpdate(True)
                     Exit Select
                 End If
 
@@ -442,17 +442,17 @@ Public Class SearchPlaces
                 Call TrefferMelden(DataGridViewWorld, "Suche Orte...")
 
                 ' The service is asked for at most 30 places.
-                Dim mList As List(Of BaseClasses.clsMultiBaseCSAPI.udtGeoItemData) = _App.NetObjects.MultiBaseCSAPI.GeocodingPlaces_GetCoordsFromName(Value, 30)
+                Dim mList As List(Of NORNERIO.ZalveLia.BaseClasses.clsZalveLiaAPI.udtGeoItemData) = _App.NetObjects.MultiBaseCSAPI.GeocodingPlaces_GetCoordsFromName(Value, 30)
 
                 If (mList Is Nothing) OrElse (mList.Count = 0) Then
                     Call TrefferMelden(DataGridViewWorld, "keine Treffer")
-                    DataGridViewWorld.EndUpdate()
+                    DataGridViewWorld.EndUpdate(True)
                     Me.Cursor = Cursors.Default
                     Me.UseWaitCursor = False
                     Exit Select
                 End If
 
-                For Each mData As BaseClasses.clsMultiBaseCSAPI.udtGeoItemData In mList
+                For Each mData As NORNERIO.ZalveLia.BaseClasses.clsZalveLiaAPI.udtGeoItemData In mList
                     Dim mDataRow As DataRow = _DataTable_Orte_Weltweit.NewRow
                     With mDataRow
                         .Item("Name") = mData.name
@@ -488,7 +488,7 @@ Public Class SearchPlaces
                     DataGridViewWorld.ZeileAuswaehlen(mR)
                 End If
 
-                DataGridViewWorld.EndUpdate()
+                DataGridViewWorld.EndUpdate(True)
 
                 If DataGridViewWorld.AnzahlZeilen > 0 Then
                     DataGridViewWorld.ZuZeileScrollen(mR)

@@ -205,7 +205,7 @@ Public Class Shape_Info
         Dim VI As DevExpress.XtraLayout.ViewInfo.LayoutControlGroupViewInfo = Root.ViewInfo
         If VI Is Nothing Then Exit Sub
 
-        Dim BP As DevExpress.Utils.Drawing.GroupObjectInfoArgs = VI.BorderInfo
+        Dim BP = VI.BorderInfo
         If BP Is Nothing OrElse BP.CaptionBounds.Width <= 0 OrElse BP.TextBounds.Left <= 0 Then Exit Sub
 
         Dim Rechts As Integer = BP.CaptionBounds.Right

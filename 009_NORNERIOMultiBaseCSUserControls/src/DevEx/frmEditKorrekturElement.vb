@@ -53,10 +53,10 @@ Public Class frmEditKorrekturElement
         Grund = ""
 
         ' Mehrfachanlage: Neuanlage je ausgewähltem Datensatz – erlaubt sind Benutzergruppen oberhalb von
-        ' UserMitGUID und User mit EditKorrekturItems.
+        ' Erfasser und User mit EditKorrekturItems.
         If IstMehrfachanlage Then
-            ' This relies on the enum order: only groups strictly above UserMitGUID pass.
-            If _App.User.UserGroup > clsEnums.eUserGroup.UserMitGUID Then Return True
+            ' This relies on the enum order: only groups strictly above Erfasser pass.
+            If _App.User.UserGroup > clsEnums.eUserGroup.Erfasser_2 Then Return True
             If _App.User.EditKorrekturItems Then Return True
             Grund = "Sie besitzen keine Berechtigung, Korrektureinträge anzulegen."
             Return False
@@ -93,7 +93,7 @@ Public Class frmEditKorrekturElement
                                                                                                           _App.Database.CommandTimeOut,
                                                                                                           _App.Database.OLEDBTransaction,
                                                                                                           False), "").ToString
-                If _App.User.HasRights(eUserRights.UpdateData, _App.User.GetGUID_User(_KorrekturElement.GUID_Daten, clsUser.eTableType.AnyLocationUser), "", GUID_Herkunft) Then
+                If _App.User.HasRights(eUserRights.eEdit, _App.User.GetGUID_User(_KorrekturElement.GUID_Daten, clsUser.eTableType.Daten), "", GUID_Herkunft) Then
                     Return True
                 ElseIf _App.User.EditKorrekturItems Then
                     ' Benutzer darf Korrekturen bearbeiten.
@@ -110,7 +110,7 @@ Public Class frmEditKorrekturElement
                 Grund = "Der Datensatz wird gerade von einem anderen Benutzer bearbeitet."
                 Return False
             Else
-                If _App.User.HasRights(eUserRights.UpdateLocation, _App.User.GetGUID_User(_KorrekturElement.GUID_Ort, clsUser.eTableType.LocationUser), "", "") Then
+                If _App.User.HasRights(eUserRights.eEditOrt, _App.User.GetGUID_User(_KorrekturElement.GUID_Ort, clsUser.eTableType.Orte), "", "") Then
                     Return True
                 ElseIf _App.User.EditKorrekturItems Then
                     ' Benutzer darf Korrekturen bearbeiten.
@@ -286,9 +286,9 @@ Public Class frmEditKorrekturElement
             txtStatus.Value = CStr(CInt(.ID_Status))
 
             If _KorrekturElement.ID_Owner > 0 Then
-                txtEigentuemer.Value = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.User,
+                txtEigentuemer.Value = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Bearbeiter,
                                                                               CStr(_KorrekturElement.ID_Owner),
-                                                                              clsEnums.eSprache.Default)
+                                                                              clsEnums.eSprache.Original)
             Else
                 txtEigentuemer.Value = "- kein Eigentümer -"
             End If
@@ -415,7 +415,7 @@ Public Class frmEditKorrekturElement
                                                                                                           _App.Database.CommandTimeOut,
                                                                                                           _App.Database.OLEDBTransaction,
                                                                                                           False), "").ToString
-                If _App.User.HasRights(eUserRights.UpdateData, _App.User.GetGUID_User(GUID_Daten, clsUser.eTableType.AnyLocationUser), "", GUID_Herkunft) Then
+                If _App.User.HasRights(eUserRights.eEdit, _App.User.GetGUID_User(GUID_Daten, clsUser.eTableType.Daten), "", GUID_Herkunft) Then
                     Return True
                 Else
                     ' Benutzer darf Korrekturen bearbeiten.
@@ -432,7 +432,7 @@ Public Class frmEditKorrekturElement
             If _App.NetObjects.LockItems.Item_Locked(GUID_Ort) Then
                 Return False
             Else
-                If _App.User.HasRights(eUserRights.UpdateLocation, _App.User.GetGUID_User(GUID_Ort, clsUser.eTableType.LocationUser), "", "") Then
+                If _App.User.HasRights(eUserRights.eEditOrt, _App.User.GetGUID_User(GUID_Ort, clsUser.eTableType.Orte), "", "") Then
                     Return True
                 Else
                     ' Benutzer darf Korrekturen bearbeiten.

@@ -44,10 +44,10 @@ Partial Public Class frmSearchArt
     Private _IsFormLoaded As Boolean = False
     Private _MustRefresh As Boolean = True
     Private _KategorieIconsField As String = ""
-    Private _Kategorie_Init As clsEnums.eKategorie = clsEnums.eKategorie.NichtDefiniert
+    Private _Kategorie_Init As clsEnums.eKategorie = clsEnums.eKategorie.Alle
     Private _Kategorie_Locked As Boolean = False
     Private _LastFilter As String = ""
-    Private _LastKategorie As eKategorie = eKategorie.NichtDefiniert
+    Private _LastKategorie As eKategorie = eKategorie.Alle
     Private _Root_Gruppe As Integer = 0
     Private _Root_SystemCode As String = ""
     Private _OnlyFHH As Boolean = False
@@ -105,7 +105,7 @@ Partial Public Class frmSearchArt
     ''' </summary>
     Public Property Kategorie_Init As clsEnums.eKategorie
         Get
-            If _Kategorie_Init = clsEnums.eKategorie.NichtDefiniert Then
+            If _Kategorie_Init = clsEnums.eKategorie.Alle Then
                 If Not _Kategorie_InitCacheLoaded Then
                     ' The registry value is read once per dialog instance and then cached. A value
                     ' saved later by the OK button is only seen by a new instance. Without a
@@ -575,7 +575,7 @@ Partial Public Class frmSearchArt
 
         _LastFilter = Filter_Basis()
         _LastKategorie = CInt(cboKategorie.Value)
-        _DataTable = Application.NetObjects.Arten.GetSearchDataTable(txtSuchwert.Value, _LastFilter, _LastKategorie, _Verbindung)
+        _DataTable = Application.NetObjects.Arten.GetSearchDataTable(txtSuchwert.Value, _LastFilter, _LastKategorie)
 
         SetGridOptions()
 
@@ -751,13 +751,13 @@ Partial Public Class frmSearchArt
             ' The category list holds seven fixed entries and is rebuilt only while it has fewer.
             If .CountItems < 7 Then
                 .Clear()
+                .AddItem(CInt(clsEnums.eKategorie.Amphibien_Reptilien), clsEnums.GetEnumDescription(clsEnums.eKategorie.Amphibien_Reptilien), "", Nothing)
+                .AddItem(CInt(clsEnums.eKategorie.Fische), clsEnums.GetEnumDescription(clsEnums.eKategorie.Fische), "", Nothing)
+                .AddItem(CInt(clsEnums.eKategorie.Saeugetiere), clsEnums.GetEnumDescription(clsEnums.eKategorie.Saeugetiere), "", Nothing)
+                .AddItem(CInt(clsEnums.eKategorie.Voegel), clsEnums.GetEnumDescription(clsEnums.eKategorie.Voegel), "", Nothing)
+                .AddItem(CInt(clsEnums.eKategorie.Wirbellose), clsEnums.GetEnumDescription(clsEnums.eKategorie.Wirbellose), "", Nothing)
                 .AddItem(CInt(clsEnums.eKategorie.Pflanzen), clsEnums.GetEnumDescription(clsEnums.eKategorie.Pflanzen), "", Nothing)
-                .AddItem(CInt(clsEnums.eKategorie.Tiere), clsEnums.GetEnumDescription(clsEnums.eKategorie.Tiere), "", Nothing)
-                .AddItem(CInt(clsEnums.eKategorie.Biotope), clsEnums.GetEnumDescription(clsEnums.eKategorie.Biotope), "", Nothing)
-                .AddItem(CInt(clsEnums.eKategorie.Biotoptypen), clsEnums.GetEnumDescription(clsEnums.eKategorie.Biotoptypen), "", Nothing)
-                .AddItem(CInt(clsEnums.eKategorie.Monitoring), clsEnums.GetEnumDescription(clsEnums.eKategorie.Monitoring), "", Nothing)
-                .AddItem(CInt(clsEnums.eKategorie.FFH_Anhang_II_Arten), clsEnums.GetEnumDescription(clsEnums.eKategorie.FFH_Anhang_II_Arten), "", Nothing)
-                .AddItem(CInt(clsEnums.eKategorie.FFH_VRL_Arten), clsEnums.GetEnumDescription(clsEnums.eKategorie.FFH_VRL_Arten), "", Nothing)
+                .AddItem(CInt(clsEnums.eKategorie.Pilze), clsEnums.GetEnumDescription(clsEnums.eKategorie.Pilze), "", Nothing)
             End If
 
             If .Value.ToString <> Kategorie_Init.ToString Then

@@ -318,9 +318,9 @@ Public Class clsSystemInfo
     Public ReadOnly Property Workgroup() As String
         Get
             Dim sResult As String = ""
-            Dim WMISearcher As New Management.ManagementObjectSearcher("root\CIMV2", "SELECT * FROM Win32_ComputerSystem")
             Dim WMIObject As Management.ManagementObject
             Try
+                Dim WMISearcher As New Management.ManagementObjectSearcher("root\CIMV2", "SELECT * FROM Win32_ComputerSystem") ' inside the Try: Mono has no WMI
                 If sResult = "" Then
                     For Each WMIObject In WMISearcher.Get
                         ' A null workgroup, for example on a domain member, returns "" at once.
@@ -336,9 +336,9 @@ Public Class clsSystemInfo
     Public ReadOnly Property Domain() As String
         Get
             Dim sResult As String = ""
-            Dim WMISearcher As New Management.ManagementObjectSearcher("root\CIMV2", "SELECT * FROM Win32_ComputerSystem")
             Dim WMIObject As Management.ManagementObject
             Try
+                Dim WMISearcher As New Management.ManagementObjectSearcher("root\CIMV2", "SELECT * FROM Win32_ComputerSystem") ' inside the Try: Mono has no WMI
                 If sResult = "" Then
                     For Each WMIObject In WMISearcher.Get
                         ' A null domain returns "" at once.

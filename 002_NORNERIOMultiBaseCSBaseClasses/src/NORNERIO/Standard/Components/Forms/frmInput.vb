@@ -38,6 +38,16 @@ Namespace Global.NORNERIO.Standard.Components.Forms
             End Set
         End Property
 
+        ''' <summary>Whether the list entries are sorted (the list box's own setting).</summary>
+        Public Property IsSorted As Boolean
+            Get
+                Return CType(Controls.Find("txtValueComboBox", True).First(), NORNERIO.Standard.Controls.DevEx.Eingabe).IsSorted
+            End Get
+            Set(value As Boolean)
+                CType(Controls.Find("txtValueComboBox", True).First(), NORNERIO.Standard.Controls.DevEx.Eingabe).IsSorted = value
+            End Set
+        End Property
+
     End Class
 
 End Namespace

@@ -1,0 +1,114 @@
+Imports NORNERIO.MultiBaseCS.BaseClasses
+Imports NORNERIO.MultiBaseCS.Forms
+Imports Npgsql
+
+''' <summary>Part 003: the BirdBase ring dialogs on a PostgreSQL session.</summary>
+Public Class Part003BirdBaseTests
+
+    Private Shared Function NewSession() As clsApplication
+        Dim Name = "mbcs_bb003_" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Using c As New NpgsqlConnection(TestDb.ConnectionString)
+            c.Open()
+            Using cmd As New NpgsqlCommand("CREATE DATABASE " & Name, c) : cmd.ExecuteNonQuery() : End Using
+        End Using
+        Dim Cs = New NpgsqlConnectionStringBuilder(TestDb.ConnectionString) With {.Database = Name}.ConnectionString
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand("CREATE TABLE MultiBaseCS (ID INT)", c) : cmd.ExecuteNonQuery() : End Using
+        End Using
+        Dim App As New clsApplication
+        Dim ErrorMsg As String = ""
+        App.Database.ConnectDataBaseConnectionString("Provider=NPGSQL;" & Cs, ErrorMsg, False, True, True)
+        Assert.Equal("", ErrorMsg)
+        Assert.True(App.Database.Version.UpdateDataBase(False, ErrorMsg, False), ErrorMsg)
+        Return App
+    End Function
+
+    Private Shared Function Field(Owner As Object, Name As String) As Object
+        Return Owner.GetType.GetProperty(Name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).GetValue(Owner)
+    End Function
+
+    Private Shared Function NewRingserie(App As clsApplication, Optional AddIn As clsEnums.eAddInType = clsEnums.eAddInType.Unbekannt) As clsRingserie
+        Dim S As New clsRingserie(App) With {.Zentrale = "DEW", .Ringserie = "X", .Bemerkung = "alt", .ID_AddIn = AddIn}
+        Assert.True(S.Store())
+        Return S
+    End Function
+
+    ' Job: a ring series is edited in its dialog (as the master data page opens it); OK saves it.
+    <Fact>
+    Public Sub EditRingserie_ChangeRemark_IsSaved()
+        Dim App = NewSession()
+        Dim S = NewRingserie(App)
+        Using frm As New BirdBase.frmEditRingserie
+            frm.Application = App
+            frm.GUID_Ringserie = S.GUID_Ringserie
+            frm.ID_AddIn = clsEnums.eAddInType.Unbekannt
+            frm.Show()
+            System.Windows.Forms.Application.DoEvents()
+            Assert.Equal("alt", Field(frm, "txtBemerkung").Value)
+            Field(frm, "txtBemerkung").Value = "neu"
+            Field(frm, "txtMaxDigits").Value = "7"
+            Dim Footer = Field(frm, "FormFooter")
+            Footer.GetType.GetMethod("cmdOK_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Footer, {Nothing, EventArgs.Empty})
+            Assert.Equal(DialogResult.OK, frm.DialogResult)
+        End Using
+        Dim R As New clsRingserie(App, S.GUID_Ringserie)
+        Assert.Equal("neu", R.Bemerkung)
+        Assert.Equal(7, R.MaxDigits)
+    End Sub
+
+    ' Job: the ring stock of a BirdBase series lists the rings created in it (on PostgreSQL the list
+    ' query filtered on tblRingserien without joining it).
+    <Fact>
+    Public Sub Ringbestand_ListsRingsOfSeries()
+        Dim App = NewSession()
+        Dim S = NewRingserie(App, clsEnums.eAddInType.Birdbase)
+        Assert.Equal(3, S.Ringe.CreateRinge(101, 103, 1, "", Nothing))
+        Using frm As New BirdBase.frmRingbestand
+            frm.Application = App
+            frm.GUID_Ringserie = S.GUID_Ringserie
+            frm.Show()
+            System.Windows.Forms.Application.DoEvents()
+            Dim Grid = Field(frm, "GridGroupingEx")
+            Assert.Equal(3, CInt(Grid.Table.Records.Count))
+        End Using
+    End Sub
+
+    ' Job: the ring issue dialog, opened for a series as the master data page opens it, lists the
+    ' series' rings still held by the central office.
+    <Fact>
+    Public Sub Ringausgabe_ListsCentralStock()
+        Dim App = NewSession()
+        Dim S = NewRingserie(App, clsEnums.eAddInType.Birdbase)
+        Assert.Equal(2, S.Ringe.CreateRinge(201, 202, 1, "", Nothing))
+        Using frm As New BirdBase.frmRingausgabe
+            frm.Application = App
+            frm.Init_GUID_Beobachter = ""
+            frm.Init_GUID_Ringserie = S.GUID_Ringserie
+            frm.Show()
+            System.Windows.Forms.Application.DoEvents()
+            Dim Grid = Field(frm, "GridGroupingZentrale")
+            Assert.Equal(2, CInt(Grid.Table.Records.Count))
+        End Using
+    End Sub
+
+    ' Job: the BatBase ring issue list of an observer (opened from the master data page) shows its issues.
+    <Fact>
+    Public Sub BatBaseRingausgabe_ListsIssuesOfObserver()
+        Dim App = NewSession()
+        Dim B = Guid.NewGuid
+        Using cmd As New NpgsqlCommand("INSERT INTO tblBeobachter (GUID_Beobachter, Beobachter, Flag_Deleted, Flag_Visible) VALUES (@b, 'Beringer', 0, 1)", CType(App.Database.OLEDBConnection, NpgsqlConnection))
+            cmd.Parameters.AddWithValue("b", B)
+            cmd.ExecuteNonQuery()
+        End Using
+        Assert.True(New clsRingausgabe(App, B.ToString, Today, "A", "100", 0).Store())
+        Using frm As New BatBase.frmRingausgabe
+            frm.Application = App
+            frm.GUID_Beobachter = B.ToString
+            frm.Show()
+            System.Windows.Forms.Application.DoEvents()
+            Assert.Equal(1, CInt(Field(frm, "GridGroupingEx").Table.Records.Count))
+        End Using
+    End Sub
+
+End Class

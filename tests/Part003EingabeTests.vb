@@ -1,0 +1,101 @@
+Imports NORNERIO.MultiBaseCS.BaseClasses
+Imports NORNERIO.MultiBaseCS.Forms
+Imports Npgsql
+
+''' <summary>Part 003: the observation entry module (ctlEingabe) of the main window.</summary>
+Public Class Part003EingabeTests
+
+    ''' <summary>Starts the program on a new PostgreSQL database as an administrator sets it up (see Part003Tests).</summary>
+    Private Shared Function Start(ByRef Cs As String) As frmMain
+        Dim Name = "mbcs_p003e_" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Using c As New NpgsqlConnection(TestDb.ConnectionString)
+            c.Open()
+            Using cmd As New NpgsqlCommand("CREATE DATABASE " & Name, c) : cmd.ExecuteNonQuery() : End Using
+        End Using
+        Cs = New NpgsqlConnectionStringBuilder(TestDb.ConnectionString) With {.Database = Name}.ConnectionString
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand("CREATE TABLE MultiBaseCS (ID INT)", c) : cmd.ExecuteNonQuery() : End Using
+        End Using
+        Dim Folder = IO.Path.Combine(IO.Path.GetTempPath, Name)
+        IO.Directory.CreateDirectory(Folder)
+        IO.File.WriteAllText(IO.Path.Combine(Folder, "MultiBaseCS_Admin.ini"), "[Default]" & vbCrLf & "Verbindung Datenbank=Provider=NPGSQL;" & Cs & vbCrLf)
+        Dim Flags = {"NoSplashScreen", "NoDataBaseConnectionDialog"}
+        Using Key = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\MultiBaseCS")
+            Dim Saved = Flags.Select(Function(f) Key.GetValue(f)).ToList
+            Try
+                For Each f In Flags : Key.SetValue(f, "True") : Next
+                Dim App As New clsApplication
+                App.Version.AppPath = Folder
+                Return clsStart.StartSession(App)
+            Finally
+                For i = 0 To Flags.Length - 1
+                    If Saved(i) Is Nothing Then Key.DeleteValue(Flags(i), False) Else Key.SetValue(Flags(i), Saved(i))
+                Next
+                IO.Directory.Delete(Folder, True)
+            End Try
+        End Using
+    End Function
+
+    ' Job: the Eingabe module opens from the main window's module selection, and an observation entered on its
+    ' page (species, observer, date, place) is saved into the database.
+    <Fact>
+    Public Sub EingabeModule_NewObservation_IsSavedFromPage()
+        Dim Cs As String = ""
+        Dim Main = Start(Cs)
+        Dim Observer = Guid.NewGuid, Place = Guid.NewGuid
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand("INSERT INTO tblArten (ID_Art, GUID_Art, SystemCode, Art_Wissenschaftlich, Art_Deutsch, ID_Kategorie) VALUES (1001, @a, '1.0.0.1001', 'Hyla arborea', 'Laubfrosch', 1);" &
+                                           "INSERT INTO tblBeobachter (GUID_Beobachter, ID_Beobachter, Beobachter, Flag_Visible) VALUES (@b, 7, 'Erika Muster', 1);" &
+                                           "INSERT INTO tblGeometrie (GUID_Ort, Ortsbezeichnung, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp) VALUES (@o, 'Teich am Wald', 0, 0, 0, 1)", c)
+                cmd.Parameters.AddWithValue("a", Guid.NewGuid) : cmd.Parameters.AddWithValue("b", Observer) : cmd.Parameters.AddWithValue("o", Place)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        Dim Culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Main.Show()
+            Dim Item = Main.MainMenuStrip.Items.Cast(Of ToolStripMenuItem).SelectMany(Function(m) m.DropDownItems.OfType(Of ToolStripMenuItem)).
+                             First(Function(m) m.Name = clsEnums.eMenuConstants.cMenu_Modulauswahl_Eingabe.ToString)
+            Item.PerformClick()
+            Dim Page = Assert.IsType(Of ctlEingabe)(Main.Page)
+            Assert.True(Page.Visible)
+            Assert.Equal(NORNERIO.MultiBaseCS.UserControls.ShortcutBar.eModule.Eingabe, Main.Navigator.SelectedPage)
+
+            Page.Beobachtung_AddNew(clsEnums.eKategorie.Amphibien_Reptilien)
+            Dim B = CType(Page.Controls.Find("Beobachtung", True)(0), NORNERIO.MultiBaseCS.UserControls.Beobachtung)
+            CType(B.Controls.Find("txtArt", True)(0), NORNERIO.Standard.Controls.FilterTextBox).Value = "1001"
+            CType(B.Controls.Find("txtBeobachter", True)(0), NORNERIO.Standard.Controls.FilterTextBox).Value = Observer.ToString
+            CType(B.Controls.Find("txtDatum", True)(0), NORNERIO.Standard.Controls.Eingabe).Value = "01.05.2024"
+            Page.Set_GUID_Ort(Place.ToString)
+            Dim ErrorMsg As String = ""
+            Assert.True(Page.Beobachtung_Store(False, ErrorMsg), ErrorMsg)
+
+            Using c As New NpgsqlConnection(Cs)
+                c.Open()
+                Using cmd As New NpgsqlCommand("SELECT ID_Art, GUID_Ort FROM tblDaten WHERE GUID_Daten = @d", c)
+                    cmd.Parameters.AddWithValue("d", Guid.Parse(Page.GUID_Daten))
+                    Using r = cmd.ExecuteReader()
+                        Assert.True(r.Read())
+                        Assert.Equal(1001, CInt(r(0)))
+                        Assert.Equal(Place, Guid.Parse(r(1).ToString))
+                    End Using
+                End Using
+            End Using
+
+            ' The side panel (additional fields, details, files, map) opens on the saved observation.
+            Page.IsShowZusatzfelder = True
+            Dim Split = CType(Page.Controls.Find("SplitterMain", True)(0), ComponentFactory.Krypton.Toolkit.KryptonSplitContainer)
+            Dim Details = Split.Panel2.Controls.OfType(Of NORNERIO.MultiBaseCS.UserControls.DevEx.Daten_Details).Single()
+            Assert.True(Details.Visible)
+            Assert.Equal(Guid.Parse(Page.GUID_Daten), Guid.Parse(Details.GUID_Daten))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
+End Class

@@ -1,0 +1,149 @@
+Imports NORNERIO.MultiBaseCS.BaseClasses
+Imports NORNERIO.MultiBaseCS.Forms
+Imports Npgsql
+
+''' <summary>Part 003: the master data edit dialogs on a PostgreSQL session.</summary>
+Public Class Part003MasterDataTests
+
+    Private Shared Function NewSession() As clsApplication
+        Dim Name = "mbcs_md003_" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Using c As New NpgsqlConnection(TestDb.ConnectionString)
+            c.Open()
+            Using cmd As New NpgsqlCommand("CREATE DATABASE " & Name, c) : cmd.ExecuteNonQuery() : End Using
+        End Using
+        Dim Cs = New NpgsqlConnectionStringBuilder(TestDb.ConnectionString) With {.Database = Name}.ConnectionString
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand("CREATE TABLE MultiBaseCS (ID INT)", c) : cmd.ExecuteNonQuery() : End Using
+        End Using
+        Dim App As New clsApplication
+        Dim ErrorMsg As String = ""
+        App.Database.ConnectDataBaseConnectionString("Provider=NPGSQL;" & Cs, ErrorMsg, False, True, True)
+        Assert.Equal("", ErrorMsg)
+        Assert.True(App.Database.Version.UpdateDataBase(False, ErrorMsg, False), ErrorMsg)
+        Return App
+    End Function
+
+    Private Shared Function Field(Owner As Object, Name As String) As Object
+        Return Owner.GetType.GetProperty(Name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).GetValue(Owner)
+    End Function
+
+    Private Shared Sub ClickOK(Owner As Object)
+        Dim Footer = Field(Owner, "FormFooter")
+        Footer.GetType.GetMethod("cmdOK_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Footer, {Nothing, EventArgs.Empty})
+    End Sub
+
+    ' Job: a collection (Sammlung) is renamed in its edit dialog; OK saves it and closes the dialog.
+    <Fact>
+    Public Sub EditSammlung_Rename_IsSaved()
+        Dim App = NewSession()
+        Dim S As New clsSammlung(App, "Herbar alt", "")
+        Assert.True(S.Store())
+        Using frm As New frmEditSammlung
+            frm.Application = App
+            frm.ID_Sammlung = S.ID_Sammlung
+            frm.Show()
+            System.Windows.Forms.Application.DoEvents()
+            Assert.Equal("Herbar alt", Field(frm, "txtSammlung").Value)
+            Field(frm, "txtSammlung").Value = "Herbar neu"
+            ClickOK(frm)
+            Assert.Equal(DialogResult.OK, frm.DialogResult)
+        End Using
+        Assert.Equal("Herbar neu", New clsSammlung(App, S.ID_Sammlung).Sammlung)
+    End Sub
+
+    ' Fault: the user dialog read its change log with SQL Server's TOP on PostgreSQL and failed to open.
+    <Fact>
+    Public Sub EditUser_PostgreSql_ShowsChangeLog()
+        Dim App = NewSession()
+        App.User.CreateAdmin(False)
+        Dim Cn = CType(App.Database.OLEDBConnection, NpgsqlConnection)
+        Dim GUID_User As Guid
+        Using cmd As New NpgsqlCommand("SELECT GUID_User FROM tblUser WHERE Login='Admin'", Cn) : GUID_User = CType(cmd.ExecuteScalar, Guid) : End Using
+        Using cmd As New NpgsqlCommand("INSERT INTO tblUserLog (GUID_UserLog, GUID_User, GUID_UserEdit, Tablename, Fieldname, ValueOld, ValueNew, Description, DomainUser, ChangeDate, LogText) VALUES (@g, @u, @u, 'tblUser', 'Login', 'alt', 'neu', '', '', now(), '')", Cn)
+            cmd.Parameters.AddWithValue("g", Guid.NewGuid)
+            cmd.Parameters.AddWithValue("u", GUID_User)
+            cmd.ExecuteNonQuery()
+        End Using
+        Using frm As New frmEditUser
+            frm.Application = App
+            frm.GUID_User = GUID_User.ToString
+            frm.Show()
+            System.Windows.Forms.Application.DoEvents()
+            Dim Log = CType(Field(frm, "GridGroupingControlEditLogs").DataSource, DataTable)
+            Assert.Equal("neu", Log.Rows.Cast(Of DataRow).Single()("ValueNew"))
+        End Using
+    End Sub
+
+    ' Job: an observer still used by an observation is deleted through the delete wizard: the wizard
+    ' hands back the chosen replacement and the observation moves to it (as ctlMasterData's delete does).
+    <Fact>
+    Public Sub AssiDeleteItem_ReplacesUsedObserver()
+        Dim App = NewSession()
+        Dim Cn = CType(App.Database.OLEDBConnection, NpgsqlConnection)
+        Dim A = Guid.NewGuid, B = Guid.NewGuid, D = Guid.NewGuid
+        Using cmd As New NpgsqlCommand("INSERT INTO tblBeobachter (GUID_Beobachter, Beobachter, Flag_Deleted, Flag_Visible) VALUES (@a, 'Alt', 0, 1), (@b, 'Neu', 0, 1); INSERT INTO tblDaten (GUID_Daten, GUID_Beobachter) VALUES (@d, @a)", Cn)
+            cmd.Parameters.AddWithValue("a", A) : cmd.Parameters.AddWithValue("b", B) : cmd.Parameters.AddWithValue("d", D)
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim Old As New clsBeobachter(App, A.ToString)
+        Using frm As New NORNERIO.MultiBaseCS.Assistents.frmAssiDeleteItem(App)
+            frm.AddDeleteItem(Old)
+            frm.Show()
+            System.Windows.Forms.Application.DoEvents()
+            ' The replacement picker is modal; its pick is set as it would set it.
+            GetType(NORNERIO.MultiBaseCS.Assistents.frmAssiDeleteItem).GetField("_GUID_Replace", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(frm, B.ToString)
+            GetType(NORNERIO.MultiBaseCS.Assistents.frmAssiDeleteItem).GetMethod("WizardControlPage1_FinishClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, {Nothing, EventArgs.Empty})
+            Assert.Equal(DialogResult.OK, frm.DialogResult)
+            Assert.True(Old.Delete(frm.GUID_Replace, frm.IsForceDelete))
+        End Using
+        Using cmd As New NpgsqlCommand("SELECT GUID_Beobachter FROM tblDaten WHERE GUID_Daten=@d", Cn)
+            cmd.Parameters.AddWithValue("d", D)
+            Assert.Equal(B, CType(cmd.ExecuteScalar, Guid))
+        End Using
+    End Sub
+
+    Private Shared Sub AddSpecies(App As clsApplication)
+        Using cmd As New NpgsqlCommand("INSERT INTO tblKategorie (ID_Kategorie, Kategorie) VALUES (4, 'Vögel'); INSERT INTO tblArten (ID_Art, GUID_Art, SystemCode, Art_Wissenschaftlich, Art_Deutsch, ID_Kategorie, Flag_Visible) VALUES (2001, @a, '4.0.0.2001', 'Turdus merula', 'Amsel', 4, 1), (2002, @b, '4.0.0.2002', 'Erithacus rubecula', 'Rotkehlchen', 4, 1)", CType(App.Database.OLEDBConnection, NpgsqlConnection))
+            cmd.Parameters.AddWithValue("a", Guid.NewGuid) : cmd.Parameters.AddWithValue("b", Guid.NewGuid)
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    ' Job: the master data page lists the species of a category; one species is hidden through its context menu.
+    <Fact>
+    Public Sub MasterData_ListsSpecies_HidesOne()
+        Dim App = NewSession()
+        AddSpecies(App)
+        Using Page As New ctlMasterData With {.Application = App}
+            Page.SetType(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eMasterData.Voegel)
+            Assert.Equal(2, Page.NumRows)
+            Page.SelectRow(Page.GetRowIndex("2002"))
+            Dim Item = New ToolStripMenuItem With {.Tag = 10003}
+            GetType(ctlMasterData).GetMethod("Menu_Clicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Page, {Item, EventArgs.Empty})
+        End Using
+        Using cmd As New NpgsqlCommand("SELECT Flag_Visible FROM tblArten WHERE ID_Art=2002", CType(App.Database.OLEDBConnection, NpgsqlConnection))
+            Assert.Equal(0, CInt(cmd.ExecuteScalar))
+        End Using
+    End Sub
+
+    ' Job: the module selection opens the Stammdaten page in the main window.
+    <Fact>
+    Public Sub Stammdaten_OpensFromMainWindow()
+        Dim Flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static
+        Dim Cs = CStr(GetType(Part003Tests).GetMethod("NewDatabase", Flags).Invoke(Nothing, Nothing))
+        Dim Main = CType(GetType(Part003Tests).GetMethod("Start", Flags).Invoke(Nothing, {Cs, Nothing}), frmMain)
+        Try
+            Main.Show()
+            Main.ShowModule(NORNERIO.MultiBaseCS.UserControls.ShortcutBar.eModule.Stammdaten)
+            System.Windows.Forms.Application.DoEvents()
+            Dim Page = Assert.IsType(Of ctlMasterData)(Main.Page)
+            Assert.True(Page.Visible)
+            Assert.Equal(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eMasterData.AlleArten, Page.Type)
+        Finally
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
+End Class

@@ -1,0 +1,141 @@
+Imports NORNERIO.MultiBaseCS.BaseClasses
+Imports NORNERIO.MultiBaseCS.Interfaces
+Imports Npgsql
+
+''' <summary>Part 005: the MultiBaseCS exchange file (.mbce) and the web portals, on PostgreSQL sessions.</summary>
+Public Class Part005MbcsTests
+
+    ''' <summary>A new MultiBaseCS database, its schema created through the session's UpdateDataBase.</summary>
+    Private Shared Function NewSession(ByRef Cs As String) As clsApplication
+        Dim Name = "mbcs_mb_" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Using c As New NpgsqlConnection(TestDb.ConnectionString)
+            c.Open()
+            Using cmd As New NpgsqlCommand("CREATE DATABASE " & Name, c) : cmd.ExecuteNonQuery() : End Using
+        End Using
+        Cs = New NpgsqlConnectionStringBuilder(TestDb.ConnectionString) With {.Database = Name}.ConnectionString
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand("CREATE TABLE MultiBaseCS (ID INT)", c) : cmd.ExecuteNonQuery() : End Using
+        End Using
+        Dim App As New clsApplication
+        Dim ErrorMsg As String = ""
+        App.Database.ConnectDataBaseConnectionString("Provider=NPGSQL;" & Cs, ErrorMsg, False, True, True)
+        Assert.Equal("", ErrorMsg)
+        Assert.True(App.Database.Version.UpdateDataBase(False, ErrorMsg, False), ErrorMsg)
+        App.TestLauf = True
+        App.System.MainWindow = New Form
+        Return App
+    End Function
+
+    Private Shared Sub AddSpecies(Cs As String)
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand("INSERT INTO tblArten (ID_Art, GUID_Art, SystemCode, Art_Wissenschaftlich, Art_Deutsch, ID_Kategorie) VALUES (2001, @g, '4.0.0.2001', 'Turdus merula', 'Amsel', 4)", c)
+                cmd.Parameters.AddWithValue("g", Guid.NewGuid)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+    Private Shared Function AddObservation(App As clsApplication, Cs As String, Bemerkung As String) As clsBeobachtung
+        AddSpecies(Cs)
+        Dim B As New clsBeobachtung(App) With {.ID_Art = 2001, .Datum = New DateTime(2024, 5, 1), .Bemerkung = Bemerkung}
+        Assert.True(B.Store(), String.Join("; ", B.LastCanStoreErrors))
+        Return B
+    End Function
+
+    ' Job: observations of a PostgreSQL database go into a MultiBaseCS exchange file (.mbce).
+    <Fact>
+    Public Sub MbcsExport_WritesObservationsToExchangeFile()
+        Dim Cs As String = ""
+        Dim App = NewSession(Cs)
+        Dim B = AddObservation(App, Cs, "Amsel am Teich")
+        Dim FileName = IO.Path.Combine(IO.Path.GetTempPath(), "p005_" & Guid.NewGuid.ToString("N") & ".mbce")
+        Dim Export As New clsExport_MBCS_MultiBaseCS(App) With {.FileName = FileName, .ShowProgress = False, .Properties = New clsExport_MBCS_MultiBaseCS_Properties}
+        Export.GUIDs_Daten.Add(B.GUID_Daten)
+        Assert.True(Export.StartExport())
+        Assert.True(Export.DoExport())
+        Using c As New System.Data.SqlServerCe.SqlCeConnection("Data Source=" & FileName)
+            c.Open()
+            Using cmd As New System.Data.SqlServerCe.SqlCeCommand("SELECT Bemerkung FROM tblDaten", c)
+                Assert.Equal("Amsel am Teich", cmd.ExecuteScalar())
+            End Using
+        End Using
+        IO.File.Delete(FileName)
+    End Sub
+
+    ' Job: an observation goes to the naturgucker portal (local stand-in) and comes back from it into another database.
+    <Fact>
+    Public Sub NaturguckerExport_ThenImport_BringsObservationIntoOtherDatabase()
+        Dim Md5 = "5f4dcc3b5aa765d61d8327deb882cf99"
+        Using Srv As New NaturguckerServiceStandIn.NaturguckerServer(8092, New Dictionary(Of String, String) From {{"ng@example.org", Md5}}, New Dictionary(Of Integer, String) From {{4711, "Turdus merula"}})
+            Srv.Start()
+            Dim CsA As String = "", CsB As String = ""
+            Dim AppA = NewSession(CsA)
+            Dim B = AddObservation(AppA, CsA, "Amsel im Park")
+            B.AnzahlMin = 3
+            Assert.True(B.Store())
+            Using c As New NpgsqlConnection(CsA)
+                c.Open()
+                Using cmd As New NpgsqlCommand("INSERT INTO tblArtenIDMapping (ID_ArtenIDMapping, ID_Art, ID_SubSystem, SubSystem, ID_Art_SubSystem) VALUES (1, 2001, 6, 'Naturgucker', 4711)", c) : cmd.ExecuteNonQuery() : End Using
+            End Using
+            Dim Export As New clsExport_REST_Naturgucker(AppA) With {.ShowProgress = False, .Properties = New clsExport_REST_Naturgucker_Properties With {.EMailAdresse = "ng@example.org", .PasswordMD5 = Md5}}
+            Export.Observations.Add(B.GUID_Daten)
+            Assert.True(Export.StartExport())
+            Assert.True(Export.DoExport())
+            Assert.Single(Srv.Sightings)
+
+            Dim AppB = NewSession(CsB)
+            AddSpecies(CsB)
+            Dim Import As New clsImport_REST_Naturgucker(AppB) With {.ShowProgress = False, .Properties = New clsImport_REST_Naturgucker_Properties With {.EMailAdresse = "ng@example.org", .PasswordMD5 = Md5}}
+            AppB.Database.BeginTransaction()
+            Assert.Equal(NORNERIO.MultiBaseCS.Interfaces.clsEnums.eImportResult.Successful, Import.StartImport())
+            Dim Guid = NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(B.GUID_Daten, AppB.Database.OLEDBConnection, ",", True)
+            Assert.Equal("Amsel im Park", AppB.Database.DLookup("Bemerkung", "tblDaten", "GUID_Daten=" & Guid))
+            Assert.Equal("2001", CStr(AppB.Database.DLookup("ID_Art", "tblDaten", "GUID_Daten=" & Guid)))
+        End Using
+    End Sub
+
+    Private Shared Function Find(Of T As Control)(f As Control, Name As String) As T
+        Return f.Controls.Find(Name, True).OfType(Of T).First()
+    End Function
+
+    ' Job: the export wizard (DevEx) for MultiBaseCS files opens non-modally; choosing XML turns the file name into an .xml file.
+    <Fact>
+    Public Sub MbcsExportWizard_XmlFormat_ChangesFileExtension()
+        Dim Cs As String = ""
+        Dim App = NewSession(Cs)
+        Using f As New NORNERIO.MultiBaseCS.Assistents.DevEx.frmAssiExportMBCS(App)
+            f.Show()
+            Application.DoEvents()
+            CObj(Find(Of Control)(f, "txtFileName")).Value = IO.Path.Combine(IO.Path.GetTempPath(), "export.mbs")
+            CType(Find(Of Control)(f, "optXML"), DevExpress.XtraEditors.CheckEdit).Checked = True
+            Assert.EndsWith("export.xml", f.FileName)
+        End Using
+    End Sub
+
+    ' Job: the import wizard (DevEx) opens non-modally on an exchange file written by the export and lists what the file holds.
+    <Fact>
+    Public Sub MbcsImportWizard_ShowsCountsOfExchangeFile()
+        Dim Cs As String = ""
+        Dim App = NewSession(Cs)
+        Dim B = AddObservation(App, Cs, "Amsel am Weg")
+        Dim FileName = IO.Path.Combine(IO.Path.GetTempPath(), "p005_" & Guid.NewGuid.ToString("N") & ".mbce")
+        Dim Export As New clsExport_MBCS_MultiBaseCS(App) With {.FileName = FileName, .ShowProgress = False, .Properties = New clsExport_MBCS_MultiBaseCS_Properties With {.ExportReferences = False}}
+        Export.GUIDs_Daten.Add(B.GUID_Daten)
+        Assert.True(Export.StartExport() AndAlso Export.DoExport())
+        Dim Db As New clsApplication_Database
+        Db.ConnectDataBase(FileName, True, False, "", True)
+        Using f As New NORNERIO.MultiBaseCS.Assistents.DevEx.frmAssiImportMBCS(App) With {.ImportModus = NORNERIO.MultiBaseCS.Assistents.DevEx.frmAssiImportMBCS.eMBCEImportModus.DataBase, .DataBase = Db}
+            f.Show()
+            Application.DoEvents()
+            Dim Source = CObj(Find(Of Control)(f, "GridGrouping")).DataSource
+            Dim Table As DataTable = If(TypeOf Source Is DataTable, Source, CType(Source, BindingSource).DataSource)
+            Dim Row = Table.Rows.Cast(Of DataRow).First(Function(r) r.ItemArray.Contains("Anzahl Beobachtungen"))
+            Assert.Contains("1", Row.ItemArray.Select(Function(v) CStr(v)))
+        End Using
+        Db.CloseConnection()
+        IO.File.Delete(FileName)
+    End Sub
+
+End Class

@@ -1,0 +1,157 @@
+Imports System.Reflection
+Imports NORNERIO.MultiBaseCS.BaseClasses
+Imports NORNERIO.MultiBaseCS.UserControls
+Imports Npgsql
+
+''' <summary>Part 009 places and areas controls (Orte und Gebiete) on a small PostgreSQL project database.</summary>
+Public Class Part009AreasTests
+
+    Private Shared Function NewSession(ByRef Cs As String) As clsApplication
+        Dim Name = "mbcs_p009a_" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Using c As New NpgsqlConnection(TestDb.ConnectionString)
+            c.Open()
+            Using cmd As New NpgsqlCommand("CREATE DATABASE " & Name, c) : cmd.ExecuteNonQuery() : End Using
+        End Using
+        Cs = New NpgsqlConnectionStringBuilder(TestDb.ConnectionString) With {.Database = Name}.ConnectionString
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand("CREATE TABLE MultiBaseCS (ID INT)", c) : cmd.ExecuteNonQuery() : End Using
+        End Using
+        Dim App As New clsApplication
+        Dim ErrorMsg As String = ""
+        App.Database.ConnectDataBaseConnectionString("Provider=NPGSQL;" & Cs, ErrorMsg, False, True, True)
+        Assert.True(App.Database.Version.UpdateDataBase(False, ErrorMsg, False), ErrorMsg)
+        Return App
+    End Function
+
+    Private Shared Sub AddPlaces(Cs As String, ParamArray Names As String())
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            For Each n In Names
+                Using cmd As New NpgsqlCommand("INSERT INTO tblGeometrie (GUID_Ort, Ortsbezeichnung, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp) VALUES (@o, @n, 0, 0, 0, 1)", c)
+                    cmd.Parameters.AddWithValue("o", Guid.NewGuid) : cmd.Parameters.AddWithValue("n", n)
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+    End Sub
+
+    Private Shared Function Names(L As Control) As String()
+        Return CType(L.Controls.Find("GridGroupingControl", True)(0), NORNERIO.Standard.Controls.GridGroupingEx).Table.Records.Cast(Of Syncfusion.Grouping.Record).Select(Function(x) CStr(x.Item("Ortsbezeichnung"))).OrderBy(Function(x) x).ToArray
+    End Function
+
+    ' Job: the places list (Gebiete_List) of the Orte page lists the places of the project database.
+    <Fact>
+    Public Sub GebieteList_ListsPlacesOfDatabase()
+        Dim Cs As String = Nothing
+        Dim App = NewSession(Cs)
+        AddPlaces(Cs, "Teich", "Wiese")
+        Using F As New Form, L As New Gebiete_List With {.Dock = DockStyle.Fill}
+            F.Controls.Add(L)
+            L.Application = App
+            F.Show()
+            L.RefreshList()
+            Assert.Equal({"Teich", "Wiese"}, Names(L).Where(Function(n) n = "Teich" OrElse n = "Wiese").ToArray)
+            Assert.Equal(Names(L).Length, L.NumRows)
+        End Using
+    End Sub
+
+    ' Job: a SQL filter applied in the list's filter bar narrows the list to the matching places.
+    <Fact>
+    Public Sub GebieteList_FilterBarSql_NarrowsList()
+        Dim Cs As String = Nothing
+        Dim App = NewSession(Cs)
+        AddPlaces(Cs, "Teich", "Wiese")
+        Using F As New Form, L As New Gebiete_List With {.Dock = DockStyle.Fill}
+            F.Controls.Add(L)
+            L.Application = App
+            F.Show()
+            L.RefreshList()
+            GetType(Gebiete_List).GetMethod("ApplyFilter_FilterBar", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(L, {"Ortsbezeichnung = 'Teich'"})
+            Assert.Equal({"Teich"}, Names(L))
+        End Using
+    End Sub
+
+    ' Job: the place tree (Gebiete_Tree) of the Orte page lists the places below the folder "Orte und Gebiete".
+    <Fact>
+    Public Sub GebieteTree_ListsPlacesOfRootFolder()
+        Dim Cs As String = Nothing
+        Dim App = NewSession(Cs)
+        Dim Root = "{0D2CA10C-6EA3-4AE6-8206-83D153A03D1C}", Folder = Guid.NewGuid
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            For Each r In {({Folder, New Guid(Root), "Gebiet", 1}), ({Guid.NewGuid, Folder, "Teich", 0})}
+                Using cmd As New NpgsqlCommand("INSERT INTO tblGeometrie (GUID_Ort, GUID_Parent, Ortsbezeichnung, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp) VALUES (@o, @p, @n, 0, 0, @g, 1)", c)
+                    cmd.Parameters.AddWithValue("o", r(0)) : cmd.Parameters.AddWithValue("p", r(1)) : cmd.Parameters.AddWithValue("n", r(2)) : cmd.Parameters.AddWithValue("g", r(3))
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+        Using F As New Form, T As New Gebiete_Tree With {.Dock = DockStyle.Fill}
+            F.Controls.Add(T)
+            F.Show()
+            T.Application = App
+            T.TreeView_Init()
+            Assert.Contains("Gebiet", Names(T))
+            Assert.DoesNotContain("Teich", Names(T))
+        End Using
+    End Sub
+
+    ' Job: the module Regionen (spatial units) opens from the main window and its tree lists the units below "Räumliche Einheiten".
+    <Fact>
+    Public Sub MainWindow_ModuleRegionen_ListsSpatialUnits()
+        Dim Main = StartMain()
+        Try
+            Main.Show()
+            Dim App = Main.Application
+            App.NetObjects.Access.Execute(App.Database.OLEDBConnection, "INSERT INTO tblRegionen (GUID_Region, GUID_Parent, Region, Flag_Group, Flag_Valid, Flag_Deleted, Flag_Visible, ID_Regiontyp, ID_Owner) VALUES ('" & Guid.NewGuid.ToString & "', 'E4C99D0E-4CFE-4AB8-A7C5-9D17F0A01685', 'Landkreis Test', 0, 1, 0, 1, 5, 0)", App.Database.CommandTimeOut, App.Database.OLEDBTransaction)
+            Main.ShowModule(ShortcutBar.eModule.Regionen)
+            Assert.IsType(Of NORNERIO.MultiBaseCS.Forms.ctlRegionen)(Main.Page)
+            Dim Grid = CType(Main.Page.Controls.Find("GridGroupingControl", True)(0), NORNERIO.Standard.Controls.GridGroupingEx)
+            Assert.Contains("Landkreis Test", Grid.Table.Records.Cast(Of Syncfusion.Grouping.Record).Select(Function(x) CStr(x.Item("Region"))))
+        Finally
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
+    ' Job: a spatial unit edited in its dialog (frmEditRegion, opened by the Regionen page) is stored and read back.
+    <Fact>
+    Public Sub EditRegion_RenamedUnit_IsStored()
+        Dim Cs As String = Nothing
+        Dim App = NewSession(Cs)
+        Dim Region = Guid.NewGuid
+        App.NetObjects.Access.Execute(App.Database.OLEDBConnection, "INSERT INTO tblRegionen (GUID_Region, ID_Region, GUID_Parent, Region, Flag_Group, Flag_Valid, Flag_Deleted, Flag_Visible, ID_Regiontyp, ID_Owner) VALUES ('" & Region.ToString & "', 1, 'E4C99D0E-4CFE-4AB8-A7C5-9D17F0A01685', 'Landkreis Alt', 0, 1, 0, 1, 5, 0)", App.Database.CommandTimeOut, App.Database.OLEDBTransaction)
+        Using F As New NORNERIO.MultiBaseCS.Forms.frmEditRegion(App, Region.ToString)
+            F.Show()
+            CType(F.Controls.Find("txtRegion", True)(0), NORNERIO.Standard.Controls.Eingabe).Value = "Landkreis Neu"
+            GetType(NORNERIO.MultiBaseCS.Forms.frmEditRegion).GetMethod("FormFooter_OKButtonClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, Nothing)
+        End Using
+        Assert.Equal("Landkreis Neu", New clsRegion(App, Region.ToString).Region)
+    End Sub
+
+    ''' <summary>Starts the main program on a new PostgreSQL database the way Part003Tests does (admin ini, no dialogs).</summary>
+    Private Shared Function StartMain() As NORNERIO.MultiBaseCS.Forms.frmMain
+        Dim Cs As String = Nothing
+        NewSession(Cs)
+        Dim Folder = IO.Path.Combine(IO.Path.GetTempPath, "mbcs_p009a_" & Guid.NewGuid.ToString("N").Substring(0, 8))
+        IO.Directory.CreateDirectory(Folder)
+        IO.File.WriteAllText(IO.Path.Combine(Folder, "MultiBaseCS_Admin.ini"), "[Default]" & vbCrLf & "Verbindung Datenbank=Provider=NPGSQL;" & Cs & vbCrLf)
+        Dim Flags = {"NoSplashScreen", "NoDataBaseConnectionDialog"}
+        Using Key = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\MultiBaseCS")
+            Dim Saved = Flags.Select(Function(f) Key.GetValue(f)).ToList
+            Try
+                For Each f In Flags : Key.SetValue(f, "True") : Next
+                Dim App As New clsApplication
+                App.Version.AppPath = Folder
+                Return NORNERIO.MultiBaseCS.Forms.clsStart.StartSession(App)
+            Finally
+                For i = 0 To Flags.Length - 1
+                    If Saved(i) Is Nothing Then Key.DeleteValue(Flags(i), False) Else Key.SetValue(Flags(i), Saved(i))
+                Next
+                IO.Directory.Delete(Folder, True)
+            End Try
+        End Using
+    End Function
+
+End Class
