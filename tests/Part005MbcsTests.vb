@@ -138,4 +138,25 @@ Public Class Part005MbcsTests
         IO.File.Delete(FileName)
     End Sub
 
+    ' Job: the import dispatcher picks the step before an import by type: Excel observations have no wizard and go on
+    ' with the busy state kept for the import; the data converter has none and stops, ending the busy state it began.
+    <Fact>
+    Public Sub ImportDispatcher_ShowAssistent_PicksStepByType()
+        Dim App As New clsApplication
+        Dim Imp As New NORNERIO.MultiBaseCS.Interfaces.clsImport With {.Application = App, .Type = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.Excel_Beobachtungen}
+        Assert.True(Imp.ShowAssistent())
+        Assert.True(App.IsBusy)
+        App.BusyEnd("Import")
+        Imp.Type = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.MBCS_Datenkonverter
+        Assert.False(Imp.ShowAssistent())
+        Assert.False(App.IsBusy)
+    End Sub
+
+    ' Job: the export dispatcher picks the wizard by type; a format that has none (FlorWin XML) goes on without a dialog.
+    <Fact>
+    Public Sub ExportDispatcher_ShowAssistent_FormatWithoutWizardGoesOn()
+        Dim Exp As New NORNERIO.MultiBaseCS.Interfaces.clsExport With {.Application = New clsApplication, .Type = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eExportTypes.XML_FlorWin}
+        Assert.True(Exp.ShowAssistent())
+    End Sub
+
 End Class

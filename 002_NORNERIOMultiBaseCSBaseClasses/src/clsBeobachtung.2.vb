@@ -51,7 +51,7 @@ Partial Public Class clsBeobachtung
   Private _DatenAnzahlen As clsDatenAnzahlen
 
   Private _GUID_Daten As String
-  Private _GUID_Daten_Insert As String
+  Private _GUID_Daten_Insert As String = ""
   Private _GUID_User As String
   Private _GUID_Creator As String
   Private _GUID_Group As String

@@ -239,7 +239,7 @@ Public Class clsDataFunctions
 
                 Dim oFundpunkt As New clsFundpunkt
                 oFundpunkt.SetNewFundpunkt(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(oDataRow("xWGS84"), 0),
-                                           NORNERIO.Standard.Components.clsGlobalFunctions.NZ(oDataRow("yWGS84"), 0))
+                                           NORNERIO.Standard.Components.clsGlobalFunctions.NZ(oDataRow("yWGS84"), 0), 4326)
 
                 ' Writes only when the map sheet or quadrant actually differs, so unchanged rows
                 ' keep their Date_Changed.
@@ -658,18 +658,19 @@ Public Class clsDataFunctions
             Else
 
                 ' Entries of this AddIn type never get a place assigned.
-                Select Case oBeobachtung.ID_AddIn
-                    Case eAddIn.Bearbeitungsvorgang
-                        Continue For
+                ' set aside: no AddIn type 'Bearbeitungsvorgang' is declared anywhere (eAddInType has none)
+                ' Select Case oBeobachtung.ID_AddIn
+                ' Case eAddIn.Bearbeitungsvorgang
+                ' Continue For
 
-                End Select
+                ' End Select
 
                 'Ort nicht vorhanden; suchen anlegen:
                 Dim sGUID_Ort As String = GetGUID_Ort(oBeobachtung)
                 ' An empty GUID means no place could be found or created, so the observation stays
                 ' unchanged.
                 If sGUID_Ort.Trim <> "" Then
-                    oBeobachtung.Set_GUID_Ort(sGUID_Ort)
+                    oBeobachtung.Set_GUID_Ort(sGUID_Ort, False)
                     oBeobachtung.Store()
                 End If
 

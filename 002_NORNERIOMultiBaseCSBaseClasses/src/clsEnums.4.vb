@@ -85,6 +85,27 @@ Partial Public Class clsEnums
         oeSetApproved
         oeSetStatusChecklist
         oeSetStatusFeldliste
+        Edit_WithAssi
+        Edit_NeuerOrt_Ankunft
+        Edit_NeuerOrt_Ankunft_Topo
+        Edit_StammdatenKomplett
+        Edit_Ortanzahl
+        GruppierenUngruppieren
+        EditSplitt
+        KeinFalsch
+        Checken
+        KeinFraglich
+        Konvertieren
+        IstGeschuetztAufheben
+        IstGeschuetzt
+        Redaktion
+        Edit_Beobachtungsdatum_Geschaetzt
+        Edit_Verhalten
+        Edit_Zaehlerart
+        Edit_Vollstaendigkeit
+        Edit_Bestimmmungsgrad
+        Edit_Genauigkeit
+        Edit_Vorkommen
     End Enum
 
     Enum eEditDataModeOrte
@@ -210,6 +231,21 @@ Partial Public Class clsEnums
         Durchgang = 102
         ArtValid = 103
         txtGefährdungskategorie = 104
+        GUID_Ort_Start = 105
+        GUID_Ort = 106
+        Flag_Fraglich = 107
+        ID_Situation = 108
+        Flag_Datenschutz = 109
+        Flag_DatenschutzAufhebung = 110
+        Flag_IstGeschuetzt = 111
+        Flag_Redaktion = 112
+        Flag_Exakt_Beob = 113
+        ID_Zaehlart = 114
+        Vollstaendigkeit = 115
+        Bestaetigung = 116
+        Genauigkeit = 117
+        IstSicherkeit = 118
+        None = 0
     End Enum
 
     Enum eEditDataFieldFile

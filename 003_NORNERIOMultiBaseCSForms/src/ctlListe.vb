@@ -61,7 +61,7 @@ Public Class ctlListe
 
     Private WithEvents _Timer As New Timer
 
-    Private WithEvents _Daten_Details As Daten_Details = Nothing
+    Private WithEvents _Daten_Details As NORNERIO.MultiBaseCS.UserControls.DevEx.Daten_Details = Nothing
 
     Private WithEvents _BirdBase_Filter As BirdBase.ctlBirdBaseFilter = Nothing
     Private WithEvents _Liste_Filter As ctlListeFilter = Nothing
@@ -74,17 +74,18 @@ Public Class ctlListe
     Private WithEvents _frmEditDetails As frmEditDetail = Nothing
     Private WithEvents _frmEditAnzahl As frmEditAnzahl = Nothing
     Private WithEvents _frmEditReferenzort As BirdBase.frmEditReferenzort = Nothing
-    Private WithEvents _frmAssiBeobachtungenEdit As Assistents.frmAssiBeobachtungenEdit = Nothing
+    ' set aside: Assistents.frmAssiBeobachtungenEdit is not yet compiling (001 plain version uses ~100 combo lists that exist nowhere)
+    ' Private WithEvents _frmAssiBeobachtungenEdit As Assistents.frmAssiBeobachtungenEdit = Nothing
 
-    Private ReadOnly Property frmAssiBeobachtungenEdit() As Assistents.frmAssiBeobachtungenEdit
-        Get
-            If _frmAssiBeobachtungenEdit Is Nothing Then
-                _frmAssiBeobachtungenEdit = New Assistents.frmAssiBeobachtungenEdit(_App)
-            End If
+    ' Private ReadOnly Property frmAssiBeobachtungenEdit() As Assistents.frmAssiBeobachtungenEdit
+        ' Get
+            ' If _frmAssiBeobachtungenEdit Is Nothing Then
+                ' _frmAssiBeobachtungenEdit = New Assistents.frmAssiBeobachtungenEdit(_App)
+            ' End If
 
-            Return _frmAssiBeobachtungenEdit
-        End Get
-    End Property
+            ' Return _frmAssiBeobachtungenEdit
+        ' End Get
+    ' End Property
 
 #End Region
 
@@ -211,12 +212,12 @@ Public Class ctlListe
     Private ReadOnly Property SearchOrte() As frmSearchOrte
         Get
             If _frmSearchOrte Is Nothing Then
-                If Application.Objects.Exists(clsApplication_Objects.eObjects.Ortssuche) = False Then
+                If Application.Objects.Exists(clsApplication_Objects.eObjects.SearchOrt) = False Then
                     Dim frm As New frmSearchOrte(Application, "", "")
-                    Application.Objects.AddObject(clsApplication_Objects.eObjects.Ortssuche, frm)
+                    Application.Objects.AddObject(clsApplication_Objects.eObjects.SearchOrt, frm)
                 End If
 
-                _frmSearchOrte = Application.Objects.GetObject(clsApplication_Objects.eObjects.Ortssuche)
+                _frmSearchOrte = Application.Objects.GetObject(clsApplication_Objects.eObjects.SearchOrt)
             End If
 
             With _frmSearchOrte
@@ -608,9 +609,9 @@ Public Class ctlListe
         Select Case EditMode
             Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eEditDataMode.LockStatus
                 Select Case _App.Database.DBMS
-                    Case Enums.eDBMS.PostgreSQLDirect, Enums.eDBMS.SQLiteDirect
+                    Case Enums.eDBMS.ePostGreSQL, Enums.eDBMS.eSQLite
                     Case Else
-                        If _App.User.HasRights(clsEnums.eUserRights.BeobachtungDatenEdit_Sperren, "", ErrorText, "") = False Then
+                        If _App.User.HasRights(clsEnums.eUserRights.eEditLockStatus, "", ErrorText, "") = False Then
                             If ErrorText.Trim = "" Then
                                 ErrorText = "Sie besitzen keine Berechtigung für diese Aktion."
                             End If
@@ -624,9 +625,9 @@ Public Class ctlListe
 
             Case Else
                 Select Case _App.Database.DBMS
-                    Case Enums.eDBMS.PostgreSQLDirect, Enums.eDBMS.SQLiteDirect
+                    Case Enums.eDBMS.ePostGreSQL, Enums.eDBMS.eSQLite
                     Case Else
-                        If _App.User.HasRights(clsEnums.eUserRights.BeobachtungDatenEdit_Stammdaten, "", ErrorText, "") = False Then
+                        If _App.User.HasRights(clsEnums.eUserRights.eEdit, "", ErrorText, "") = False Then
                             If ErrorText.Trim = "" Then
                                 ErrorText = "Sie besitzen keine Berechtigung für diese Aktion."
                             End If
@@ -642,24 +643,25 @@ Public Class ctlListe
             Case clsEnums.eEditDataMode.Edit_WithAssi
 
                 ' Assistent anzeigen und bearbeiten
-                With frmAssiBeobachtungenEdit
-                    If Beobachtungen_List.FilterModus <> clsBeobachtungenList.eFilterModus.NoFilter Then
-                        ' Filter-Beobachtungen
-                        .GUID_Daten_Filter = (From Item In Beobachtungen_List.Beobachtungen.FilterItems Select Item.ToString).ToList
-                    Else
-                        ' KEINE Filter-Beobachtungen
-                        .GUID_Daten_Filter = Nothing
-                    End If
+                ' set aside: Assistents.frmAssiBeobachtungenEdit is not yet compiling (001 plain version uses ~100 combo lists that exist nowhere)
+                ' With frmAssiBeobachtungenEdit
+                    ' If Beobachtungen_List.FilterModus <> clsBeobachtungenList.eFilterModus.KeinFilter Then
+                        ' ' Filter-Beobachtungen
+                        ' .GUID_Daten_Filter = (From Item In Beobachtungen_List.Beobachtungen.FilterItems Select Item.ToString).ToList
+                    ' Else
+                        ' ' KEINE Filter-Beobachtungen
+                        ' .GUID_Daten_Filter = Nothing
+                    ' End If
 
-                    .GUID_Daten_SelectedEntrys = Me.SelectedListItems_List
+                    ' .GUID_Daten_SelectedEntrys = Me.SelectedListItems_List
 
-                    .IsGroupModus = False
+                    ' .IsGroupModus = False
 
-                    .EditDataField_Init = clsEnums.eEditDataField.None
-                    .EditDataField_Locked = False
+                    ' .EditDataField_Init = clsEnums.eEditDataField.None
+                    ' .EditDataField_Locked = False
 
-                    .ShowDialog(_App.System.MainWindow)
-                End With
+                    ' .ShowDialog(_App.System.MainWindow)
+                ' End With
 
             Case clsEnums.eEditDataMode.Edit_NeuerOrt_Ankunft
                 With SearchOrte
@@ -730,43 +732,45 @@ Public Class ctlListe
                 End With
 
             Case clsEnums.eEditDataMode.GruppierenUngruppieren
-                With frmAssiBeobachtungenEdit
-                    If Beobachtungen_List.FilterModus <> clsBeobachtungenList.eFilterModus.NoFilter Then
-                        ' Filter-Beobachtungen
-                        .GUID_Daten_Filter = (From Item In Beobachtungen_List.Beobachtungen.FilterItems Select Item.ToString).ToList
-                    Else
-                        ' KEINE Filter-Beobachtungen
-                        .GUID_Daten_Filter = Nothing
-                    End If
+                ' set aside: Assistents.frmAssiBeobachtungenEdit is not yet compiling (001 plain version uses ~100 combo lists that exist nowhere)
+                ' With frmAssiBeobachtungenEdit
+                    ' If Beobachtungen_List.FilterModus <> clsBeobachtungenList.eFilterModus.KeinFilter Then
+                        ' ' Filter-Beobachtungen
+                        ' .GUID_Daten_Filter = (From Item In Beobachtungen_List.Beobachtungen.FilterItems Select Item.ToString).ToList
+                    ' Else
+                        ' ' KEINE Filter-Beobachtungen
+                        ' .GUID_Daten_Filter = Nothing
+                    ' End If
 
-                    .GUID_Daten_SelectedEntrys = Me.SelectedListItems_List
+                    ' .GUID_Daten_SelectedEntrys = Me.SelectedListItems_List
 
-                    .IsGroupModus = False
+                    ' .IsGroupModus = False
 
-                    .EditDataField_Init = clsEnums.eEditDataField.ID_Situation
-                    .EditDataField_Locked = True
+                    ' .EditDataField_Init = clsEnums.eEditDataField.ID_Situation
+                    ' .EditDataField_Locked = True
 
-                    .ShowDialog(_App.System.MainWindow)
-                End With
+                    ' .ShowDialog(_App.System.MainWindow)
+                ' End With
 
             Case clsEnums.eEditDataMode.EditSplitt
-                Dim objBeobachtungenSplitt As New clsDataFunctions
+                ' set aside: clsDataFunctions has no Split work mode (no splitting logic in this version)
+                ' Dim objBeobachtungenSplitt As New clsDataFunctions
 
-                With objBeobachtungenSplitt
-                    .Application = _App
-                    .UseTransaction = True
-                    .WorkMode = clsDataFunctions.eWorkMode.Split
+                ' With objBeobachtungenSplitt
+                    ' .Application = _App
+                    ' .UseTransaction = True
+                    ' .WorkMode = clsDataFunctions.eWorkMode.Split
 
-                    ' Beobachtungen selektieren und splitten
-                    .GUID_Daten = SelectedListItems_List
+                    ' ' Beobachtungen selektieren und splitten
+                    ' .GUID_Daten = SelectedListItems_List
 
-                    ' Bearbeitung durchführen
-                    If .DoWork Then
-                        ' Anzeige Treffer und Filter aktualisieren
-                        Call RefreshList(True)
+                    ' ' Bearbeitung durchführen
+                    ' If .DoWork Then
+                        ' ' Anzeige Treffer und Filter aktualisieren
+                        ' Call RefreshList(True)
 
-                    End If
-                End With
+                    ' End If
+                ' End With
 
             Case clsEnums.eEditDataMode.KeinFalsch
                 BeobEdit = New clsBeobachtungenEdit(_App)
@@ -883,7 +887,7 @@ Public Class ctlListe
             Case clsEnums.eEditDataMode.Edit_Verhalten
                 BeobEdit = New clsBeobachtungenEdit(_App)
                 BeobEdit.GUID_Daten = SelectedListItems_List
-                If BeobEdit.SaveData(clsEnums.eEditDataField.Verhalten, NewValue.Trim.ToLower, clsBeobachtungenEdit.eSpecialFunctions.None, "", "") = False Then
+                If BeobEdit.SaveData(clsEnums.eEditDataField.VerhaltenZustand, NewValue.Trim.ToLower, clsBeobachtungenEdit.eSpecialFunctions.None, "", "") = False Then
                     Call ShowBeobachtungenEditErrorMsg("Die Bearbeitung war nicht erfolgreich.", BeobEdit.Errors)
                 Else
                     If BeobEdit.ResultMessage.Trim <> "" Then
@@ -936,7 +940,7 @@ Public Class ctlListe
                 ' Anzeige Treffer und Filter aktualisieren
                 Call RefreshList(True)
 
-            Case clsEnums.eEditDataMode.EditReferenzorte
+            Case clsEnums.eEditDataMode.BirdBaseReferenzort
                 With frmEditReferenzort
                     If .ShowDialog(_App.System.MainWindow) <> Windows.Forms.DialogResult.OK Then Exit Sub
 
@@ -947,7 +951,7 @@ Public Class ctlListe
                         .Application = _App
 
                         .UseTransaction = True
-                        .WorkMode = clsDataFunctions.eWorkMode.EditReferenzorte
+                        .WorkMode = clsDataFunctions.eWorkMode.Update_BirdBase_ReferencePlaces
 
                         ' Beobachtungen selektieren und bearbeiten
                         .GUID_Daten = Me.SelectedListItems_List
@@ -966,8 +970,8 @@ Public Class ctlListe
                     Case "1"
                         ' Beobachtungen sperren
                         With _App.NetObjects.LockItems
-                            .Clear_GUID_Items(clsEnums.eLockEntity.Beobachtung)
-                            .Add_GUIDs_Item(clsEnums.eLockEntity.Beobachtung, Me.SelectedListItems_List)
+                            .Clear_GUID_Items(clsEnums.eLockEntity.Beobachtungen)
+                            .Add_GUIDs_Item(clsEnums.eLockEntity.Beobachtungen, Me.SelectedListItems_List)
                         End With
 
                         With New frmEditLockStatus
@@ -981,9 +985,9 @@ Public Class ctlListe
 
                     Case Else
                         With _App.NetObjects.LockItems
-                            .Clear_GUID_Items(clsEnums.eLockEntity.Beobachtung)
-                            .Add_GUIDs_Item(clsEnums.eLockEntity.Beobachtung, Me.SelectedListItems_List)
-                            .Items_Delete_Lock(clsEnums.eLockEntity.Beobachtung)
+                            .Clear_GUID_Items(clsEnums.eLockEntity.Beobachtungen)
+                            .Add_GUIDs_Item(clsEnums.eLockEntity.Beobachtungen, Me.SelectedListItems_List)
+                            .Items_Delete_Lock(clsEnums.eLockEntity.Beobachtungen)
                         End With
 
                         ' Anzeige Treffer und Filter aktualisieren
@@ -1114,7 +1118,7 @@ Public Class ctlListe
         DisplayColumns.Add("SQL-Statement", Nothing, Nothing, Nothing)
         DisplayColumns.Add("Bemerkung", Nothing, Nothing, Nothing)
 
-        SQLString = "SELECT ID_SQL,SQLName AS 'Bezeichnung',SQLStatement AS 'SQL-Statement',Description AS 'Bemerkung',ID_User AS 'ID_User' FROM tblUserSQL WHERE ID_TableType=" & clsEnums.eUserSQLTableType.Beobachtungen
+        SQLString = "SELECT ID_SQL,SQLName AS 'Bezeichnung',SQLStatement AS 'SQL-Statement',Description AS 'Bemerkung',ID_User AS 'ID_User' FROM tblUserSQL WHERE ID_TableType=" & clsEnums.eUserSQLTableType.tblDaten
         SQLString = _App.NetObjects.Access.ReplaceFieldAlias(SQLString, _App.NetObjects.Access.DBMS(_App.Database.OLEDBConnection))
 
         frm = New frmListSearchSQL("", "")
@@ -1126,7 +1130,7 @@ Public Class ctlListe
 
             ' UserID der AdminMultiBase ermitteln, um Demo-SQL-Statements zu filtern
             Select Case _App.Database.DBMS
-                Case Enums.eDBMS.SQL2005, Enums.eDBMS.SQL2005Direct
+                Case Enums.eDBMS.eSQLServer, Enums.eDBMS.eSQLServer
                     .IDUserOffizell = _App.NetObjects.Access.ExecuteScalar(_App.Database.OLEDBConnection, "SELECT ID_User FROM tblUser WHERE UPPER(Login)=UPPER('Admin')", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
                 Case Else
                     .IDUserOffizell = _App.NetObjects.Access.ExecuteScalar(_App.Database.OLEDBConnection, "SELECT ID_User FROM tblUser WHERE Login='Admin'", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
@@ -1145,7 +1149,7 @@ Public Class ctlListe
             .Text = Application.Version.AppTitle
 
             .ShowIndexColumn = False
-            .VisibleColumns = DisplayColumns
+            .VisibleColumns = DisplayColumns.Cast(Of String).ToList
             .MultiSelect = False
         End With
 
@@ -1171,7 +1175,7 @@ Public Class ctlListe
         frm.SQLStatement = SQLStatement
 
         If frm.ShowDialog = Windows.Forms.DialogResult.OK Then
-            Dim SQL As New clsUserSQL(_App, frm.Bezeichnung, frm.SQLStatement, frm.Bemerkung, _App.User.ID_User, clsEnums.eUserSQLTableType.Beobachtungen)
+            Dim SQL As New clsUserSQL(_App, frm.Bezeichnung, frm.SQLStatement, frm.Bemerkung, _App.User.ID_User, clsEnums.eUserSQLTableType.tblDaten)
 
             If SQL.Store = True Then
                 MessageBox.Show("Das SQL-Statement wurde gespeichert.", Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -1209,7 +1213,7 @@ Public Class ctlListe
                     RaiseEvent ShowWaitBar("Zusatzfelder werden geladen...")
                     ShowWait = True
 
-                    _Daten_Details = New Daten_Details
+                    _Daten_Details = New NORNERIO.MultiBaseCS.UserControls.DevEx.Daten_Details
                     _Daten_Details.RegistryType = "Liste"
                     _Daten_Details.Application = Application
                     KryptonSplitContainerMain.Panel2.Controls.Add(_Daten_Details)
@@ -1303,7 +1307,8 @@ Public Class ctlListe
     Private Sub Beobachtungen_List_SQLStatement_SyntaxClicked(ShortText As String, Tag As Object) Handles Beobachtungen_List.SQLStatement_SyntaxClicked
         Dim FilterType As clsFilterFields.eFilterType
         Dim frmSearchQuery As frmEditQuery
-        Dim frmQueryBuilder As frmQueryBuilder
+        ' set aside: DevEx.frmQueryBuilder is not yet compiling
+        ' Dim frmQueryBuilder As frmQueryBuilder
         Dim Map As clsMap
         Dim FilterField As clsFilterField
         Dim GeoWhereClause As String = ""
@@ -1320,49 +1325,50 @@ Public Class ctlListe
         End If
 
         Select Case FilterType
-            Case clsFilterFields.eFilterType.Abfrage
-                frmQueryBuilder = New frmQueryBuilder
+            Case clsFilterFields.eFilterType.Beobachtungen_Query_Builder
+                ' set aside: DevEx.frmQueryBuilder is not yet compiling
+                ' frmQueryBuilder = New frmQueryBuilder
 
-                With frmQueryBuilder
-                    .Application = _App
+                ' With frmQueryBuilder
+                    ' .Application = _App
 
-                    Select Case _App.Version.AppEdition
-                        Case clsEnums.eAppEdition.BirdBase
-                            .FilterEntity = clsEnums.eFilterEntity.Beobachtung_BirdBase
-                        Case Else
-                            If _App.Optionen.AddInSettings.IsShowModul_BatBase = True Then
-                                .FilterEntity = clsEnums.eFilterEntity.Beobachtung_BatBase
-                            Else
-                                .FilterEntity = clsEnums.eFilterEntity.Beobachtung
-                            End If
-                    End Select
+                    ' Select Case _App.Version.AppEdition
+                        ' Case clsEnums.eAppEdition.BirdBase
+                            ' .FilterEntity = clsEnums.eFilterEntity.BirdBase
+                        ' Case Else
+                            ' If _App.Optionen.AddInSettings.IsShowModul_BatBase = True Then
+                                ' .FilterEntity = clsEnums.eFilterEntity.BatBase
+                            ' Else
+                                ' .FilterEntity = clsEnums.eFilterEntity.Beobachtungen
+                            ' End If
+                    ' End Select
 
-                    If .ShowDialog = Windows.Forms.DialogResult.OK Then
-                        If Beobachtungen_List.FilterText.ToLower.Replace("where", "").Trim <> "" Then
-                            Select Case MessageBox.Show("Der benutzerdefinierte Filter enthält bereits einen SQL-Ausdruck." & vbCrLf & vbCrLf &
-                                                        "Möchten Sie den vorhandenen SQL-Ausdruck durch den neuen ersetzen?",
-                                                        _App.Version.AppTitle, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
-                                Case Windows.Forms.DialogResult.Yes
-                                    Beobachtungen_List.FilterText = .ResultQuery
-                                Case Windows.Forms.DialogResult.No
-                                    Beobachtungen_List.AddFilterText(.ResultQuery)
-                                Case Else
-                                    ' Abbrechen durch Anwender, nichts tun
-                            End Select
-                        Else
-                            ' noch kein SQL-Statement eingegeben => entsprechend fortfahren
-                            Beobachtungen_List.FilterText = .ResultQuery
-                        End If
-                    End If
-                End With
+                    ' If .ShowDialog = Windows.Forms.DialogResult.OK Then
+                        ' If Beobachtungen_List.FilterText.ToLower.Replace("where", "").Trim <> "" Then
+                            ' Select Case MessageBox.Show("Der benutzerdefinierte Filter enthält bereits einen SQL-Ausdruck." & vbCrLf & vbCrLf &
+                                                        ' "Möchten Sie den vorhandenen SQL-Ausdruck durch den neuen ersetzen?",
+                                                        ' _App.Version.AppTitle, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
+                                ' Case Windows.Forms.DialogResult.Yes
+                                    ' Beobachtungen_List.FilterText = .ResultQuery
+                                ' Case Windows.Forms.DialogResult.No
+                                    ' Beobachtungen_List.AddFilterText(.ResultQuery)
+                                ' Case Else
+                                    ' ' Abbrechen durch Anwender, nichts tun
+                            ' End Select
+                        ' Else
+                            ' ' noch kein SQL-Statement eingegeben => entsprechend fortfahren
+                            ' Beobachtungen_List.FilterText = .ResultQuery
+                        ' End If
+                    ' End If
+                ' End With
 
-            Case clsFilterFields.eFilterType.Map
+            Case clsFilterFields.eFilterType.Beobachtungen_Spatial_Rect
                 Map = New clsMap
                 With Map
                     .Application = Application
 
                     .Result_RasterValueLength = 5
-                    .MapControlModus = clsMap.eMapControlModus.OrtsSuche
+                    .MapControlModus = clsMap.eMapControlModus.Digitalisierung
                     .AllowUserDrawPolygons = False
                     .AllowUserDrawRects = True
                     .AllowUserDrawOnlyOne = True
@@ -1393,7 +1399,7 @@ Public Class ctlListe
                 End With
 
             Case Else
-                frmSearchQuery = New frmEditQuery(_App, clsEnums.eFilterEntity.Beobachtung)
+                frmSearchQuery = New frmEditQuery(_App, clsEnums.eFilterEntity.Beobachtungen)
                 frmSearchQuery.InitForm(FilterType, Nothing, Caption)
                 If frmSearchQuery.ShowDialog = Windows.Forms.DialogResult.OK Then
                     If Beobachtungen_List.FilterText.ToLower.Replace("where", "").Trim <> "" Then
@@ -1424,11 +1430,11 @@ Public Class ctlListe
     End Sub
 
     Private Sub BirdBase_Filter_SetFilter(ByVal QueryText As String) Handles _BirdBase_Filter.SetFilter
-        SetFilter(clsBeobachtungenList.eFilterModus.BirdBaseFilter, QueryText, "")
+        SetFilter(clsBeobachtungenList.eFilterModus.BirdBase, QueryText, "")
     End Sub
 
     Private Sub Liste_Filter_SetFilter(ByVal QueryText As String) Handles _Liste_Filter.SetFilter
-        SetFilter(clsBeobachtungenList.eFilterModus.ListeFilter, QueryText, "")
+        SetFilter(clsBeobachtungenList.eFilterModus.FilterForm, QueryText, "")
     End Sub
 
     Private Sub Beobachtungen_List_EditBirdBaseItem(ByVal GUID_Daten As String) Handles Beobachtungen_List.EditBirdBaseItem
@@ -1526,7 +1532,7 @@ Public Class ctlListe
         RaiseEvent CloseWaitBar()
     End Sub
 
-    Private Sub _frmAssiBeobachtungenEdit_BeobachtungenEdited() Handles _frmAssiBeobachtungenEdit.BeobachtungenEdited, _frmEditAnzahl.BeobachtungenEdited, _frmEditDetails.BeobachtungenEdited
+    Private Sub _frmAssiBeobachtungenEdit_BeobachtungenEdited() Handles _frmEditAnzahl.BeobachtungenEdited, _frmEditDetails.BeobachtungenEdited
         ' Zusatzfelder neu laden, wegen geänderter Inhalte der Zusatzfelder
         If Not _Daten_Details Is Nothing Then
             ' Zusatzfelder laden
@@ -1651,7 +1657,7 @@ Public Class ctlListe
         _App.BusyStart("DeleteBeobachtungen")
 
         Select Case frmAssi.DataSourceModus
-            Case clsEnums.eDataSourceMode.Filter
+            Case clsEnums.eDataSourceMode.ActiveFilter
                 GUIDs_Daten = FilterItems
             Case Else
                 GUIDs_Daten = SelectedListItems()

@@ -122,12 +122,12 @@ Partial Class ctlListeFilter
         Me.txtGeprueftInfo.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtGeprueftInfo.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtGeprueftInfo.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtGeprueftInfo.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.kein
+        Me.txtGeprueftInfo.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtGeprueftInfo.ButtonImageUser = Nothing
         Me.txtGeprueftInfo.ButtonTabStop = False
         Me.txtGeprueftInfo.ButtonToolTip = ""
         Me.txtGeprueftInfo.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtGeprueftInfo.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Singleselect
+        Me.txtGeprueftInfo.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtGeprueftInfo.ContextMenuInt = Nothing
         Me.txtGeprueftInfo.DisplayMember = ""
         Me.txtGeprueftInfo.DisplayText = ""
@@ -174,7 +174,7 @@ Partial Class ctlListeFilter
         Me.txtGeprueftInfo.TextColor = System.Drawing.Color.Black
         Me.txtGeprueftInfo.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtGeprueftInfo.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtGeprueftInfo.Type = NORNERIO.Standard.Controls.Eingabe.eType.Listwert
+        Me.txtGeprueftInfo.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtGeprueftInfo.Value = ""
         Me.txtGeprueftInfo.ValueMember = ""
         '
@@ -187,7 +187,7 @@ Partial Class ctlListeFilter
         Me.txtGeprueftVon.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtGeprueftVon.DataFilter = ""
         Me.txtGeprueftVon.DataTable = Nothing
-        Me.txtGeprueftVon.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DataTableText
+        Me.txtGeprueftVon.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtGeprueftVon.DisplayMember = ""
         Me.txtGeprueftVon.ExcludeSearchColumns = CType(resources.GetObject("txtGeprueftVon.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtGeprueftVon.InfoText = ""
@@ -233,7 +233,7 @@ Partial Class ctlListeFilter
         Me.txtGeprueftVon.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtGeprueftVon.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtGeprueftVon.Ticks = CType(0, Long)
-        Me.txtGeprueftVon.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Listwert
+        Me.txtGeprueftVon.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtGeprueftVon.Value = ""
         Me.txtGeprueftVon.ValueMember = ""
         Me.txtGeprueftVon.VisibleColumns = CType(resources.GetObject("txtGeprueftVon.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -247,12 +247,12 @@ Partial Class ctlListeFilter
         Me.txtGeprueftAm.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtGeprueftAm.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtGeprueftAm.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtGeprueftAm.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.kein
+        Me.txtGeprueftAm.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtGeprueftAm.ButtonImageUser = Nothing
         Me.txtGeprueftAm.ButtonTabStop = False
         Me.txtGeprueftAm.ButtonToolTip = ""
         Me.txtGeprueftAm.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtGeprueftAm.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Singleselect
+        Me.txtGeprueftAm.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtGeprueftAm.ContextMenuInt = Nothing
         Me.txtGeprueftAm.DisplayMember = ""
         Me.txtGeprueftAm.DisplayText = ""
@@ -299,7 +299,7 @@ Partial Class ctlListeFilter
         Me.txtGeprueftAm.TextColor = System.Drawing.Color.Black
         Me.txtGeprueftAm.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtGeprueftAm.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtGeprueftAm.Type = NORNERIO.Standard.Controls.Eingabe.eType.Listwert
+        Me.txtGeprueftAm.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtGeprueftAm.Value = ""
         Me.txtGeprueftAm.ValueMember = ""
         '
@@ -311,12 +311,12 @@ Partial Class ctlListeFilter
         Me.txtAnzahl_NichtBluehend.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahl_NichtBluehend.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahl_NichtBluehend.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahl_NichtBluehend.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.kein
+        Me.txtAnzahl_NichtBluehend.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahl_NichtBluehend.ButtonImageUser = Nothing
         Me.txtAnzahl_NichtBluehend.ButtonTabStop = False
         Me.txtAnzahl_NichtBluehend.ButtonToolTip = ""
         Me.txtAnzahl_NichtBluehend.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl_NichtBluehend.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Singleselect
+        Me.txtAnzahl_NichtBluehend.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahl_NichtBluehend.ContextMenuInt = Nothing
         Me.txtAnzahl_NichtBluehend.DisplayMember = ""
         Me.txtAnzahl_NichtBluehend.DisplayText = ""
@@ -363,7 +363,7 @@ Partial Class ctlListeFilter
         Me.txtAnzahl_NichtBluehend.TextColor = System.Drawing.Color.Black
         Me.txtAnzahl_NichtBluehend.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahl_NichtBluehend.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahl_NichtBluehend.Type = NORNERIO.Standard.Controls.Eingabe.eType.Listwert
+        Me.txtAnzahl_NichtBluehend.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahl_NichtBluehend.Value = ""
         Me.txtAnzahl_NichtBluehend.ValueMember = ""
         '
@@ -375,12 +375,12 @@ Partial Class ctlListeFilter
         Me.txtAnzahl_Bluehend.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahl_Bluehend.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahl_Bluehend.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahl_Bluehend.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.kein
+        Me.txtAnzahl_Bluehend.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahl_Bluehend.ButtonImageUser = Nothing
         Me.txtAnzahl_Bluehend.ButtonTabStop = False
         Me.txtAnzahl_Bluehend.ButtonToolTip = ""
         Me.txtAnzahl_Bluehend.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl_Bluehend.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Singleselect
+        Me.txtAnzahl_Bluehend.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahl_Bluehend.ContextMenuInt = Nothing
         Me.txtAnzahl_Bluehend.DisplayMember = ""
         Me.txtAnzahl_Bluehend.DisplayText = ""
@@ -427,7 +427,7 @@ Partial Class ctlListeFilter
         Me.txtAnzahl_Bluehend.TextColor = System.Drawing.Color.Black
         Me.txtAnzahl_Bluehend.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahl_Bluehend.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahl_Bluehend.Type = NORNERIO.Standard.Controls.Eingabe.eType.Listwert
+        Me.txtAnzahl_Bluehend.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahl_Bluehend.Value = ""
         Me.txtAnzahl_Bluehend.ValueMember = ""
         '
@@ -440,12 +440,12 @@ Partial Class ctlListeFilter
         Me.txtAnzahl_Weiblich.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahl_Weiblich.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahl_Weiblich.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahl_Weiblich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.kein
+        Me.txtAnzahl_Weiblich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahl_Weiblich.ButtonImageUser = Nothing
         Me.txtAnzahl_Weiblich.ButtonTabStop = False
         Me.txtAnzahl_Weiblich.ButtonToolTip = ""
         Me.txtAnzahl_Weiblich.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl_Weiblich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Singleselect
+        Me.txtAnzahl_Weiblich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahl_Weiblich.ContextMenuInt = Nothing
         Me.txtAnzahl_Weiblich.DisplayMember = ""
         Me.txtAnzahl_Weiblich.DisplayText = ""
@@ -492,7 +492,7 @@ Partial Class ctlListeFilter
         Me.txtAnzahl_Weiblich.TextColor = System.Drawing.Color.Black
         Me.txtAnzahl_Weiblich.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahl_Weiblich.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahl_Weiblich.Type = NORNERIO.Standard.Controls.Eingabe.eType.Listwert
+        Me.txtAnzahl_Weiblich.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahl_Weiblich.Value = ""
         Me.txtAnzahl_Weiblich.ValueMember = ""
         '
@@ -505,12 +505,12 @@ Partial Class ctlListeFilter
         Me.txtAnzahl_Maennlich.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahl_Maennlich.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahl_Maennlich.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahl_Maennlich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.kein
+        Me.txtAnzahl_Maennlich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahl_Maennlich.ButtonImageUser = Nothing
         Me.txtAnzahl_Maennlich.ButtonTabStop = False
         Me.txtAnzahl_Maennlich.ButtonToolTip = ""
         Me.txtAnzahl_Maennlich.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl_Maennlich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Singleselect
+        Me.txtAnzahl_Maennlich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahl_Maennlich.ContextMenuInt = Nothing
         Me.txtAnzahl_Maennlich.DisplayMember = ""
         Me.txtAnzahl_Maennlich.DisplayText = ""
@@ -557,7 +557,7 @@ Partial Class ctlListeFilter
         Me.txtAnzahl_Maennlich.TextColor = System.Drawing.Color.Black
         Me.txtAnzahl_Maennlich.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahl_Maennlich.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahl_Maennlich.Type = NORNERIO.Standard.Controls.Eingabe.eType.Listwert
+        Me.txtAnzahl_Maennlich.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahl_Maennlich.Value = ""
         Me.txtAnzahl_Maennlich.ValueMember = ""
         '
@@ -570,12 +570,12 @@ Partial Class ctlListeFilter
         Me.txtAnzahl_Max.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahl_Max.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahl_Max.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahl_Max.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.kein
+        Me.txtAnzahl_Max.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahl_Max.ButtonImageUser = Nothing
         Me.txtAnzahl_Max.ButtonTabStop = False
         Me.txtAnzahl_Max.ButtonToolTip = ""
         Me.txtAnzahl_Max.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl_Max.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Singleselect
+        Me.txtAnzahl_Max.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahl_Max.ContextMenuInt = Nothing
         Me.txtAnzahl_Max.DisplayMember = ""
         Me.txtAnzahl_Max.DisplayText = ""
@@ -622,7 +622,7 @@ Partial Class ctlListeFilter
         Me.txtAnzahl_Max.TextColor = System.Drawing.Color.Black
         Me.txtAnzahl_Max.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahl_Max.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahl_Max.Type = NORNERIO.Standard.Controls.Eingabe.eType.Listwert
+        Me.txtAnzahl_Max.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahl_Max.Value = ""
         Me.txtAnzahl_Max.ValueMember = ""
         '
@@ -635,12 +635,12 @@ Partial Class ctlListeFilter
         Me.txtAnzahl_Min.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahl_Min.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahl_Min.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahl_Min.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.kein
+        Me.txtAnzahl_Min.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahl_Min.ButtonImageUser = Nothing
         Me.txtAnzahl_Min.ButtonTabStop = False
         Me.txtAnzahl_Min.ButtonToolTip = ""
         Me.txtAnzahl_Min.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahl_Min.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Singleselect
+        Me.txtAnzahl_Min.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAnzahl_Min.ContextMenuInt = Nothing
         Me.txtAnzahl_Min.DisplayMember = ""
         Me.txtAnzahl_Min.DisplayText = ""
@@ -687,7 +687,7 @@ Partial Class ctlListeFilter
         Me.txtAnzahl_Min.TextColor = System.Drawing.Color.Black
         Me.txtAnzahl_Min.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahl_Min.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahl_Min.Type = NORNERIO.Standard.Controls.Eingabe.eType.Listwert
+        Me.txtAnzahl_Min.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahl_Min.Value = ""
         Me.txtAnzahl_Min.ValueMember = ""
         '
@@ -700,12 +700,12 @@ Partial Class ctlListeFilter
         Me.txtBemerkung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBemerkung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBemerkung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.kein
+        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtBemerkung.ButtonImageUser = Nothing
         Me.txtBemerkung.ButtonTabStop = False
         Me.txtBemerkung.ButtonToolTip = ""
         Me.txtBemerkung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Singleselect
+        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtBemerkung.ContextMenuInt = Nothing
         Me.txtBemerkung.DisplayMember = ""
         Me.txtBemerkung.DisplayText = ""
@@ -752,7 +752,7 @@ Partial Class ctlListeFilter
         Me.txtBemerkung.TextColor = System.Drawing.Color.Black
         Me.txtBemerkung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBemerkung.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Listwert
+        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBemerkung.Value = ""
         Me.txtBemerkung.ValueMember = ""
         '
@@ -765,7 +765,7 @@ Partial Class ctlListeFilter
         Me.txtGeschlecht.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtGeschlecht.DataFilter = ""
         Me.txtGeschlecht.DataTable = Nothing
-        Me.txtGeschlecht.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DataTableText
+        Me.txtGeschlecht.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtGeschlecht.DisplayMember = ""
         Me.txtGeschlecht.ExcludeSearchColumns = CType(resources.GetObject("txtGeschlecht.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtGeschlecht.InfoText = ""
@@ -811,7 +811,7 @@ Partial Class ctlListeFilter
         Me.txtGeschlecht.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtGeschlecht.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtGeschlecht.Ticks = CType(0, Long)
-        Me.txtGeschlecht.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Listwert
+        Me.txtGeschlecht.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtGeschlecht.Value = ""
         Me.txtGeschlecht.ValueMember = ""
         Me.txtGeschlecht.VisibleColumns = CType(resources.GetObject("txtGeschlecht.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -826,7 +826,7 @@ Partial Class ctlListeFilter
         Me.txtFundtyp.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtFundtyp.DataFilter = ""
         Me.txtFundtyp.DataTable = Nothing
-        Me.txtFundtyp.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DataTableText
+        Me.txtFundtyp.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtFundtyp.DisplayMember = ""
         Me.txtFundtyp.ExcludeSearchColumns = CType(resources.GetObject("txtFundtyp.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtFundtyp.InfoText = ""
@@ -872,7 +872,7 @@ Partial Class ctlListeFilter
         Me.txtFundtyp.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtFundtyp.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtFundtyp.Ticks = CType(0, Long)
-        Me.txtFundtyp.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Listwert
+        Me.txtFundtyp.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtFundtyp.Value = ""
         Me.txtFundtyp.ValueMember = ""
         Me.txtFundtyp.VisibleColumns = CType(resources.GetObject("txtFundtyp.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -887,7 +887,7 @@ Partial Class ctlListeFilter
         Me.txtRegion.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtRegion.DataFilter = ""
         Me.txtRegion.DataTable = Nothing
-        Me.txtRegion.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DataTableText
+        Me.txtRegion.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtRegion.DisplayMember = ""
         Me.txtRegion.ExcludeSearchColumns = CType(resources.GetObject("txtRegion.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtRegion.InfoText = ""
@@ -933,7 +933,7 @@ Partial Class ctlListeFilter
         Me.txtRegion.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtRegion.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtRegion.Ticks = CType(0, Long)
-        Me.txtRegion.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Listwert
+        Me.txtRegion.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtRegion.Value = ""
         Me.txtRegion.ValueMember = ""
         Me.txtRegion.VisibleColumns = CType(resources.GetObject("txtRegion.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -948,7 +948,7 @@ Partial Class ctlListeFilter
         Me.txtQuartier.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtQuartier.DataFilter = ""
         Me.txtQuartier.DataTable = Nothing
-        Me.txtQuartier.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DataTableText
+        Me.txtQuartier.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtQuartier.DisplayMember = ""
         Me.txtQuartier.ExcludeSearchColumns = CType(resources.GetObject("txtQuartier.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtQuartier.InfoText = ""
@@ -994,7 +994,7 @@ Partial Class ctlListeFilter
         Me.txtQuartier.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtQuartier.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtQuartier.Ticks = CType(0, Long)
-        Me.txtQuartier.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Listwert
+        Me.txtQuartier.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtQuartier.Value = ""
         Me.txtQuartier.ValueMember = ""
         Me.txtQuartier.VisibleColumns = CType(resources.GetObject("txtQuartier.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1009,7 +1009,7 @@ Partial Class ctlListeFilter
         Me.txtBiotop.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtBiotop.DataFilter = ""
         Me.txtBiotop.DataTable = Nothing
-        Me.txtBiotop.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DataTableText
+        Me.txtBiotop.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtBiotop.DisplayMember = ""
         Me.txtBiotop.ExcludeSearchColumns = CType(resources.GetObject("txtBiotop.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtBiotop.InfoText = ""
@@ -1055,7 +1055,7 @@ Partial Class ctlListeFilter
         Me.txtBiotop.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBiotop.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtBiotop.Ticks = CType(0, Long)
-        Me.txtBiotop.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Listwert
+        Me.txtBiotop.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtBiotop.Value = ""
         Me.txtBiotop.ValueMember = ""
         Me.txtBiotop.VisibleColumns = CType(resources.GetObject("txtBiotop.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1070,7 +1070,7 @@ Partial Class ctlListeFilter
         Me.txtToleranz.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtToleranz.DataFilter = ""
         Me.txtToleranz.DataTable = Nothing
-        Me.txtToleranz.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DataTableText
+        Me.txtToleranz.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtToleranz.DisplayMember = ""
         Me.txtToleranz.ExcludeSearchColumns = CType(resources.GetObject("txtToleranz.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtToleranz.InfoText = ""
@@ -1116,7 +1116,7 @@ Partial Class ctlListeFilter
         Me.txtToleranz.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtToleranz.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtToleranz.Ticks = CType(0, Long)
-        Me.txtToleranz.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Listwert
+        Me.txtToleranz.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtToleranz.Value = ""
         Me.txtToleranz.ValueMember = ""
         Me.txtToleranz.VisibleColumns = CType(resources.GetObject("txtToleranz.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1131,12 +1131,12 @@ Partial Class ctlListeFilter
         Me.txtMTB.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtMTB.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtMTB.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtMTB.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.kein
+        Me.txtMTB.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtMTB.ButtonImageUser = Nothing
         Me.txtMTB.ButtonTabStop = False
         Me.txtMTB.ButtonToolTip = ""
         Me.txtMTB.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtMTB.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Singleselect
+        Me.txtMTB.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtMTB.ContextMenuInt = Nothing
         Me.txtMTB.DisplayMember = ""
         Me.txtMTB.DisplayText = ""
@@ -1183,7 +1183,7 @@ Partial Class ctlListeFilter
         Me.txtMTB.TextColor = System.Drawing.Color.Black
         Me.txtMTB.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtMTB.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtMTB.Type = NORNERIO.Standard.Controls.Eingabe.eType.Listwert
+        Me.txtMTB.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtMTB.Value = ""
         Me.txtMTB.ValueMember = ""
         '
@@ -1196,12 +1196,12 @@ Partial Class ctlListeFilter
         Me.txtWeitereBeobachter.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtWeitereBeobachter.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtWeitereBeobachter.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtWeitereBeobachter.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.kein
+        Me.txtWeitereBeobachter.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtWeitereBeobachter.ButtonImageUser = Nothing
         Me.txtWeitereBeobachter.ButtonTabStop = False
         Me.txtWeitereBeobachter.ButtonToolTip = ""
         Me.txtWeitereBeobachter.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtWeitereBeobachter.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Singleselect
+        Me.txtWeitereBeobachter.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtWeitereBeobachter.ContextMenuInt = Nothing
         Me.txtWeitereBeobachter.DisplayMember = ""
         Me.txtWeitereBeobachter.DisplayText = ""
@@ -1248,7 +1248,7 @@ Partial Class ctlListeFilter
         Me.txtWeitereBeobachter.TextColor = System.Drawing.Color.Black
         Me.txtWeitereBeobachter.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtWeitereBeobachter.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtWeitereBeobachter.Type = NORNERIO.Standard.Controls.Eingabe.eType.Listwert
+        Me.txtWeitereBeobachter.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtWeitereBeobachter.Value = ""
         Me.txtWeitereBeobachter.ValueMember = ""
         '
@@ -1261,7 +1261,7 @@ Partial Class ctlListeFilter
         Me.txtVerwendung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtVerwendung.DataFilter = ""
         Me.txtVerwendung.DataTable = Nothing
-        Me.txtVerwendung.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DataTableText
+        Me.txtVerwendung.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtVerwendung.DisplayMember = ""
         Me.txtVerwendung.ExcludeSearchColumns = CType(resources.GetObject("txtVerwendung.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtVerwendung.InfoText = ""
@@ -1307,7 +1307,7 @@ Partial Class ctlListeFilter
         Me.txtVerwendung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtVerwendung.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtVerwendung.Ticks = CType(0, Long)
-        Me.txtVerwendung.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Listwert
+        Me.txtVerwendung.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtVerwendung.Value = ""
         Me.txtVerwendung.ValueMember = ""
         Me.txtVerwendung.VisibleColumns = CType(resources.GetObject("txtVerwendung.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1322,7 +1322,7 @@ Partial Class ctlListeFilter
         Me.txtHerausgabe.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtHerausgabe.DataFilter = ""
         Me.txtHerausgabe.DataTable = Nothing
-        Me.txtHerausgabe.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DataTableText
+        Me.txtHerausgabe.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtHerausgabe.DisplayMember = ""
         Me.txtHerausgabe.ExcludeSearchColumns = CType(resources.GetObject("txtHerausgabe.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtHerausgabe.InfoText = ""
@@ -1368,7 +1368,7 @@ Partial Class ctlListeFilter
         Me.txtHerausgabe.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtHerausgabe.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtHerausgabe.Ticks = CType(0, Long)
-        Me.txtHerausgabe.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Listwert
+        Me.txtHerausgabe.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtHerausgabe.Value = ""
         Me.txtHerausgabe.ValueMember = ""
         Me.txtHerausgabe.VisibleColumns = CType(resources.GetObject("txtHerausgabe.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1383,7 +1383,7 @@ Partial Class ctlListeFilter
         Me.txtSammlung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtSammlung.DataFilter = ""
         Me.txtSammlung.DataTable = Nothing
-        Me.txtSammlung.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DataTableText
+        Me.txtSammlung.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtSammlung.DisplayMember = ""
         Me.txtSammlung.ExcludeSearchColumns = CType(resources.GetObject("txtSammlung.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtSammlung.InfoText = ""
@@ -1429,7 +1429,7 @@ Partial Class ctlListeFilter
         Me.txtSammlung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtSammlung.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtSammlung.Ticks = CType(0, Long)
-        Me.txtSammlung.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Listwert
+        Me.txtSammlung.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtSammlung.Value = ""
         Me.txtSammlung.ValueMember = ""
         Me.txtSammlung.VisibleColumns = CType(resources.GetObject("txtSammlung.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1444,7 +1444,7 @@ Partial Class ctlListeFilter
         Me.txtQuelle.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtQuelle.DataFilter = ""
         Me.txtQuelle.DataTable = Nothing
-        Me.txtQuelle.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DataTableText
+        Me.txtQuelle.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtQuelle.DisplayMember = ""
         Me.txtQuelle.ExcludeSearchColumns = CType(resources.GetObject("txtQuelle.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtQuelle.InfoText = ""
@@ -1490,7 +1490,7 @@ Partial Class ctlListeFilter
         Me.txtQuelle.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtQuelle.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtQuelle.Ticks = CType(0, Long)
-        Me.txtQuelle.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Listwert
+        Me.txtQuelle.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtQuelle.Value = ""
         Me.txtQuelle.ValueMember = ""
         Me.txtQuelle.VisibleColumns = CType(resources.GetObject("txtQuelle.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1505,7 +1505,7 @@ Partial Class ctlListeFilter
         Me.txtVerhalten.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtVerhalten.DataFilter = ""
         Me.txtVerhalten.DataTable = Nothing
-        Me.txtVerhalten.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DataTableText
+        Me.txtVerhalten.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtVerhalten.DisplayMember = ""
         Me.txtVerhalten.ExcludeSearchColumns = CType(resources.GetObject("txtVerhalten.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtVerhalten.InfoText = ""
@@ -1551,7 +1551,7 @@ Partial Class ctlListeFilter
         Me.txtVerhalten.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtVerhalten.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtVerhalten.Ticks = CType(0, Long)
-        Me.txtVerhalten.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Listwert
+        Me.txtVerhalten.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtVerhalten.Value = ""
         Me.txtVerhalten.ValueMember = ""
         Me.txtVerhalten.VisibleColumns = CType(resources.GetObject("txtVerhalten.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1566,7 +1566,7 @@ Partial Class ctlListeFilter
         Me.txtReproduktion.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtReproduktion.DataFilter = ""
         Me.txtReproduktion.DataTable = Nothing
-        Me.txtReproduktion.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DataTableText
+        Me.txtReproduktion.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtReproduktion.DisplayMember = ""
         Me.txtReproduktion.ExcludeSearchColumns = CType(resources.GetObject("txtReproduktion.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtReproduktion.InfoText = ""
@@ -1612,7 +1612,7 @@ Partial Class ctlListeFilter
         Me.txtReproduktion.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtReproduktion.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtReproduktion.Ticks = CType(0, Long)
-        Me.txtReproduktion.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Listwert
+        Me.txtReproduktion.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtReproduktion.Value = ""
         Me.txtReproduktion.ValueMember = ""
         Me.txtReproduktion.VisibleColumns = CType(resources.GetObject("txtReproduktion.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1627,7 +1627,7 @@ Partial Class ctlListeFilter
         Me.txtBestimmer.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtBestimmer.DataFilter = ""
         Me.txtBestimmer.DataTable = Nothing
-        Me.txtBestimmer.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DataTableText
+        Me.txtBestimmer.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtBestimmer.DisplayMember = ""
         Me.txtBestimmer.ExcludeSearchColumns = CType(resources.GetObject("txtBestimmer.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtBestimmer.InfoText = ""
@@ -1673,7 +1673,7 @@ Partial Class ctlListeFilter
         Me.txtBestimmer.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBestimmer.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtBestimmer.Ticks = CType(0, Long)
-        Me.txtBestimmer.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Listwert
+        Me.txtBestimmer.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtBestimmer.Value = ""
         Me.txtBestimmer.ValueMember = ""
         Me.txtBestimmer.VisibleColumns = CType(resources.GetObject("txtBestimmer.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1728,12 +1728,12 @@ Partial Class ctlListeFilter
         Me.txtAdministrativeEinheit.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAdministrativeEinheit.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAdministrativeEinheit.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAdministrativeEinheit.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.kein
+        Me.txtAdministrativeEinheit.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAdministrativeEinheit.ButtonImageUser = Nothing
         Me.txtAdministrativeEinheit.ButtonTabStop = False
         Me.txtAdministrativeEinheit.ButtonToolTip = "Räumliche Einheit suchen..."
         Me.txtAdministrativeEinheit.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAdministrativeEinheit.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Singleselect
+        Me.txtAdministrativeEinheit.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAdministrativeEinheit.ContextMenuInt = Nothing
         Me.txtAdministrativeEinheit.DisplayMember = ""
         Me.txtAdministrativeEinheit.DisplayText = ""
@@ -1780,7 +1780,7 @@ Partial Class ctlListeFilter
         Me.txtAdministrativeEinheit.TextColor = System.Drawing.Color.Black
         Me.txtAdministrativeEinheit.TextReadOnlyBackColor = System.Drawing.Color.White
         Me.txtAdministrativeEinheit.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAdministrativeEinheit.Type = NORNERIO.Standard.Controls.Eingabe.eType.Listwert
+        Me.txtAdministrativeEinheit.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAdministrativeEinheit.Value = ""
         Me.txtAdministrativeEinheit.ValueMember = ""
         '
@@ -1793,7 +1793,7 @@ Partial Class ctlListeFilter
         Me.txtZusatzmodul.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtZusatzmodul.DataFilter = ""
         Me.txtZusatzmodul.DataTable = Nothing
-        Me.txtZusatzmodul.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DataTableText
+        Me.txtZusatzmodul.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtZusatzmodul.DisplayMember = ""
         Me.txtZusatzmodul.ExcludeSearchColumns = CType(resources.GetObject("txtZusatzmodul.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtZusatzmodul.InfoText = ""
@@ -1839,7 +1839,7 @@ Partial Class ctlListeFilter
         Me.txtZusatzmodul.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtZusatzmodul.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtZusatzmodul.Ticks = CType(0, Long)
-        Me.txtZusatzmodul.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Listwert
+        Me.txtZusatzmodul.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtZusatzmodul.Value = ""
         Me.txtZusatzmodul.ValueMember = ""
         Me.txtZusatzmodul.VisibleColumns = CType(resources.GetObject("txtZusatzmodul.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1853,12 +1853,12 @@ Partial Class ctlListeFilter
         Me.txtJahr.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtJahr.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtJahr.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.kein
+        Me.txtJahr.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtJahr.ButtonImageUser = Nothing
         Me.txtJahr.ButtonTabStop = False
         Me.txtJahr.ButtonToolTip = ""
         Me.txtJahr.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Singleselect
+        Me.txtJahr.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtJahr.ContextMenuInt = Nothing
         Me.txtJahr.DisplayMember = ""
         Me.txtJahr.DisplayText = ""
@@ -1905,7 +1905,7 @@ Partial Class ctlListeFilter
         Me.txtJahr.TextColor = System.Drawing.Color.Black
         Me.txtJahr.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtJahr.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.Listwert
+        Me.txtJahr.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtJahr.Value = ""
         Me.txtJahr.ValueMember = ""
         '
@@ -1918,7 +1918,7 @@ Partial Class ctlListeFilter
         Me.txtBeobachter.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtBeobachter.DataFilter = ""
         Me.txtBeobachter.DataTable = Nothing
-        Me.txtBeobachter.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DataTableText
+        Me.txtBeobachter.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtBeobachter.DisplayMember = ""
         Me.txtBeobachter.ExcludeSearchColumns = CType(resources.GetObject("txtBeobachter.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtBeobachter.InfoText = ""
@@ -1964,7 +1964,7 @@ Partial Class ctlListeFilter
         Me.txtBeobachter.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBeobachter.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtBeobachter.Ticks = CType(0, Long)
-        Me.txtBeobachter.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Listwert
+        Me.txtBeobachter.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtBeobachter.Value = ""
         Me.txtBeobachter.ValueMember = ""
         Me.txtBeobachter.VisibleColumns = CType(resources.GetObject("txtBeobachter.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1979,12 +1979,12 @@ Partial Class ctlListeFilter
         Me.txtOrtszuordnung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtOrtszuordnung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtOrtszuordnung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtOrtszuordnung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.kein
+        Me.txtOrtszuordnung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtOrtszuordnung.ButtonImageUser = Nothing
         Me.txtOrtszuordnung.ButtonTabStop = False
         Me.txtOrtszuordnung.ButtonToolTip = "Ort suchen ..."
         Me.txtOrtszuordnung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtOrtszuordnung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Singleselect
+        Me.txtOrtszuordnung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtOrtszuordnung.ContextMenuInt = Nothing
         Me.txtOrtszuordnung.DisplayMember = ""
         Me.txtOrtszuordnung.DisplayText = ""
@@ -2031,7 +2031,7 @@ Partial Class ctlListeFilter
         Me.txtOrtszuordnung.TextColor = System.Drawing.Color.Black
         Me.txtOrtszuordnung.TextReadOnlyBackColor = System.Drawing.Color.White
         Me.txtOrtszuordnung.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtOrtszuordnung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Listwert
+        Me.txtOrtszuordnung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtOrtszuordnung.Value = ""
         Me.txtOrtszuordnung.ValueMember = ""
         '
@@ -2044,12 +2044,12 @@ Partial Class ctlListeFilter
         Me.txtGruppe.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtGruppe.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtGruppe.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtGruppe.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.kein
+        Me.txtGruppe.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtGruppe.ButtonImageUser = Nothing
         Me.txtGruppe.ButtonTabStop = False
         Me.txtGruppe.ButtonToolTip = "Gruppe suchen ..."
         Me.txtGruppe.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtGruppe.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Singleselect
+        Me.txtGruppe.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtGruppe.ContextMenuInt = Nothing
         Me.txtGruppe.DisplayMember = ""
         Me.txtGruppe.DisplayText = ""
@@ -2096,7 +2096,7 @@ Partial Class ctlListeFilter
         Me.txtGruppe.TextColor = System.Drawing.Color.Black
         Me.txtGruppe.TextReadOnlyBackColor = System.Drawing.Color.White
         Me.txtGruppe.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtGruppe.Type = NORNERIO.Standard.Controls.Eingabe.eType.Listwert
+        Me.txtGruppe.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtGruppe.Value = ""
         Me.txtGruppe.ValueMember = ""
         '
@@ -2109,12 +2109,12 @@ Partial Class ctlListeFilter
         Me.txtArt.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtArt.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtArt.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtArt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.kein
+        Me.txtArt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtArt.ButtonImageUser = Nothing
         Me.txtArt.ButtonTabStop = False
         Me.txtArt.ButtonToolTip = "Art suchen ..."
         Me.txtArt.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtArt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Singleselect
+        Me.txtArt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtArt.ContextMenuInt = Nothing
         Me.txtArt.DisplayMember = ""
         Me.txtArt.DisplayText = ""
@@ -2161,7 +2161,7 @@ Partial Class ctlListeFilter
         Me.txtArt.TextColor = System.Drawing.Color.Black
         Me.txtArt.TextReadOnlyBackColor = System.Drawing.Color.White
         Me.txtArt.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtArt.Type = NORNERIO.Standard.Controls.Eingabe.eType.Listwert
+        Me.txtArt.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtArt.Value = ""
         Me.txtArt.ValueMember = ""
         '
@@ -2174,12 +2174,12 @@ Partial Class ctlListeFilter
         Me.txtOrtsbezeichnung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtOrtsbezeichnung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtOrtsbezeichnung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtOrtsbezeichnung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.kein
+        Me.txtOrtsbezeichnung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtOrtsbezeichnung.ButtonImageUser = Nothing
         Me.txtOrtsbezeichnung.ButtonTabStop = False
         Me.txtOrtsbezeichnung.ButtonToolTip = ""
         Me.txtOrtsbezeichnung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtOrtsbezeichnung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Singleselect
+        Me.txtOrtsbezeichnung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtOrtsbezeichnung.ContextMenuInt = Nothing
         Me.txtOrtsbezeichnung.DisplayMember = ""
         Me.txtOrtsbezeichnung.DisplayText = ""
@@ -2226,7 +2226,7 @@ Partial Class ctlListeFilter
         Me.txtOrtsbezeichnung.TextColor = System.Drawing.Color.Black
         Me.txtOrtsbezeichnung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtOrtsbezeichnung.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtOrtsbezeichnung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Listwert
+        Me.txtOrtsbezeichnung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtOrtsbezeichnung.Value = ""
         Me.txtOrtsbezeichnung.ValueMember = ""
         '
@@ -2239,7 +2239,7 @@ Partial Class ctlListeFilter
         Me.txtQualitaet.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtQualitaet.DataFilter = ""
         Me.txtQualitaet.DataTable = Nothing
-        Me.txtQualitaet.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DataTableText
+        Me.txtQualitaet.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtQualitaet.DisplayMember = ""
         Me.txtQualitaet.ExcludeSearchColumns = CType(resources.GetObject("txtQualitaet.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtQualitaet.InfoText = ""
@@ -2285,7 +2285,7 @@ Partial Class ctlListeFilter
         Me.txtQualitaet.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtQualitaet.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtQualitaet.Ticks = CType(0, Long)
-        Me.txtQualitaet.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Listwert
+        Me.txtQualitaet.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtQualitaet.Value = ""
         Me.txtQualitaet.ValueMember = ""
         Me.txtQualitaet.VisibleColumns = CType(resources.GetObject("txtQualitaet.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -2300,7 +2300,7 @@ Partial Class ctlListeFilter
         Me.txtEinheit.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtEinheit.DataFilter = ""
         Me.txtEinheit.DataTable = Nothing
-        Me.txtEinheit.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DataTableText
+        Me.txtEinheit.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtEinheit.DisplayMember = ""
         Me.txtEinheit.ExcludeSearchColumns = CType(resources.GetObject("txtEinheit.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtEinheit.InfoText = ""
@@ -2346,7 +2346,7 @@ Partial Class ctlListeFilter
         Me.txtEinheit.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtEinheit.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtEinheit.Ticks = CType(0, Long)
-        Me.txtEinheit.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Listwert
+        Me.txtEinheit.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtEinheit.Value = ""
         Me.txtEinheit.ValueMember = ""
         Me.txtEinheit.VisibleColumns = CType(resources.GetObject("txtEinheit.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -2361,7 +2361,7 @@ Partial Class ctlListeFilter
         Me.txtNachweisTyp.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtNachweisTyp.DataFilter = ""
         Me.txtNachweisTyp.DataTable = Nothing
-        Me.txtNachweisTyp.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DataTableText
+        Me.txtNachweisTyp.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtNachweisTyp.DisplayMember = ""
         Me.txtNachweisTyp.ExcludeSearchColumns = CType(resources.GetObject("txtNachweisTyp.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtNachweisTyp.InfoText = ""
@@ -2407,7 +2407,7 @@ Partial Class ctlListeFilter
         Me.txtNachweisTyp.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtNachweisTyp.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtNachweisTyp.Ticks = CType(0, Long)
-        Me.txtNachweisTyp.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Listwert
+        Me.txtNachweisTyp.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtNachweisTyp.Value = ""
         Me.txtNachweisTyp.ValueMember = ""
         Me.txtNachweisTyp.VisibleColumns = CType(resources.GetObject("txtNachweisTyp.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -2421,12 +2421,12 @@ Partial Class ctlListeFilter
         Me.txtDatum.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtDatum.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtDatum.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtDatum.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.kein
+        Me.txtDatum.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtDatum.ButtonImageUser = Nothing
         Me.txtDatum.ButtonTabStop = False
         Me.txtDatum.ButtonToolTip = ""
         Me.txtDatum.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtDatum.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Singleselect
+        Me.txtDatum.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtDatum.ContextMenuInt = Nothing
         Me.txtDatum.DisplayMember = ""
         Me.txtDatum.DisplayText = ""
@@ -2473,7 +2473,7 @@ Partial Class ctlListeFilter
         Me.txtDatum.TextColor = System.Drawing.Color.Black
         Me.txtDatum.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtDatum.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtDatum.Type = NORNERIO.Standard.Controls.Eingabe.eType.Listwert
+        Me.txtDatum.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtDatum.Value = ""
         Me.txtDatum.ValueMember = ""
         '
@@ -2486,7 +2486,7 @@ Partial Class ctlListeFilter
         Me.txtHerkunft.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtHerkunft.DataFilter = ""
         Me.txtHerkunft.DataTable = Nothing
-        Me.txtHerkunft.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DataTableText
+        Me.txtHerkunft.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtHerkunft.DisplayMember = ""
         Me.txtHerkunft.ExcludeSearchColumns = CType(resources.GetObject("txtHerkunft.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtHerkunft.InfoText = ""
@@ -2532,7 +2532,7 @@ Partial Class ctlListeFilter
         Me.txtHerkunft.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtHerkunft.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtHerkunft.Ticks = CType(0, Long)
-        Me.txtHerkunft.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Listwert
+        Me.txtHerkunft.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtHerkunft.Value = ""
         Me.txtHerkunft.ValueMember = ""
         Me.txtHerkunft.VisibleColumns = CType(resources.GetObject("txtHerkunft.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -2611,7 +2611,7 @@ Partial Class ctlListeFilter
         Me.txtFlagFilter.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtFlagFilter.DataFilter = ""
         Me.txtFlagFilter.DataTable = Nothing
-        Me.txtFlagFilter.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DataTableText
+        Me.txtFlagFilter.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtFlagFilter.DisplayMember = ""
         Me.txtFlagFilter.ExcludeSearchColumns = CType(resources.GetObject("txtFlagFilter.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtFlagFilter.InfoText = ""
@@ -2657,7 +2657,7 @@ Partial Class ctlListeFilter
         Me.txtFlagFilter.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtFlagFilter.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtFlagFilter.Ticks = CType(0, Long)
-        Me.txtFlagFilter.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Listwert
+        Me.txtFlagFilter.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtFlagFilter.Value = ""
         Me.txtFlagFilter.ValueMember = ""
         Me.txtFlagFilter.VisibleColumns = CType(resources.GetObject("txtFlagFilter.VisibleColumns"), System.Collections.Generic.List(Of String))

@@ -60,7 +60,7 @@ Partial Public Class ctlListeFilter
                             eFilterFields.Jahr,
                             eFilterFields.Ortsbezeichnung,
                             eFilterFields.Ortszuordnung,
-                            eFilterFields.AdministrativeEinheit,
+                            eFilterFields.RaeumlicheEinheit,
                             eFilterFields.Beobachter,
                             eFilterFields.Nachweistyp,
                             eFilterFields.Qualitaet,
@@ -97,13 +97,13 @@ Partial Public Class ctlListeFilter
     ''' </summary>
     Private ReadOnly Property SearchRegionen() As MultiBaseCS.UserControls.frmSearchRegion
         Get
-            If Not Me.Application.Objects.Exists(BaseClasses.clsApplication_Objects.eObjects.frmSearchRegion) Then
+            If Not Me.Application.Objects.Exists(BaseClasses.clsApplication_Objects.eObjects.SearchRegion) Then
                 Dim neu As New MultiBaseCS.UserControls.frmSearchRegion(Me.Application)
 
-                Me.Application.Objects.AddObject(BaseClasses.clsApplication_Objects.eObjects.frmSearchRegion, neu)
+                Me.Application.Objects.AddObject(BaseClasses.clsApplication_Objects.eObjects.SearchRegion, neu)
             End If
 
-            Return CType(Me.Application.Objects.GetObject(BaseClasses.clsApplication_Objects.eObjects.frmSearchRegion), MultiBaseCS.UserControls.frmSearchRegion)
+            Return CType(Me.Application.Objects.GetObject(BaseClasses.clsApplication_Objects.eObjects.SearchRegion), MultiBaseCS.UserControls.frmSearchRegion)
         End Get
     End Property
 
@@ -117,13 +117,13 @@ Partial Public Class ctlListeFilter
             ' The reference is cached after the first lookup. Later accesses reuse it even if the
             ' entry in Application.Objects is replaced.
             If Me._frmSearchOrte Is Nothing Then
-                If Not Me.Application.Objects.Exists(BaseClasses.clsApplication_Objects.eObjects.frmSearchOrt) Then
+                If Not Me.Application.Objects.Exists(BaseClasses.clsApplication_Objects.eObjects.SearchOrt) Then
                     Dim neu As New MultiBaseCS.UserControls.frmSearchOrte(Me.Application, "", "")
 
-                    Me.Application.Objects.AddObject(BaseClasses.clsApplication_Objects.eObjects.frmSearchOrt, neu)
+                    Me.Application.Objects.AddObject(BaseClasses.clsApplication_Objects.eObjects.SearchOrt, neu)
                 End If
 
-                Me._frmSearchOrte = CType(Me.Application.Objects.GetObject(BaseClasses.clsApplication_Objects.eObjects.frmSearchOrt), MultiBaseCS.UserControls.frmSearchOrte)
+                Me._frmSearchOrte = CType(Me.Application.Objects.GetObject(BaseClasses.clsApplication_Objects.eObjects.SearchOrt), MultiBaseCS.UserControls.frmSearchOrte)
             End If
 
 
@@ -266,8 +266,8 @@ Partial Public Class ctlListeFilter
             End If
         End With
         With Me.txtAdministrativeEinheit
-            .Value = Me.Application.NetObjects.Registry.Get34uFormSetting(Me.Application.Version.AppTitle, Me.cRegistryName, "Value_" & eFilterFields.AdministrativeEinheit, "")
-            .Tag = Me.Application.NetObjects.Registry.Get34uFormSetting(Me.Application.Version.AppTitle, Me.cRegistryName, "Tag_" & eFilterFields.AdministrativeEinheit, "")
+            .Value = Me.Application.NetObjects.Registry.Get34uFormSetting(Me.Application.Version.AppTitle, Me.cRegistryName, "Value_" & eFilterFields.RaeumlicheEinheit, "")
+            .Tag = Me.Application.NetObjects.Registry.Get34uFormSetting(Me.Application.Version.AppTitle, Me.cRegistryName, "Tag_" & eFilterFields.RaeumlicheEinheit, "")
             If NZ(.Tag, "").ToString.Trim = "" Then
                 .Tag = Nothing
             End If
@@ -299,14 +299,14 @@ Partial Public Class ctlListeFilter
         Me.txtBemerkung.Value = Me.Application.NetObjects.Registry.Get34uFormSetting(Me.Application.Version.AppTitle, Me.cRegistryName, "Value_" & eFilterFields.Bemerkung, "")
         Me.txtAnzahl_Min.Value = Me.Application.NetObjects.Registry.Get34uFormSetting(Me.Application.Version.AppTitle, Me.cRegistryName, "Value_" & eFilterFields.Anzahl_Min, "")
         Me.txtAnzahl_Max.Value = Me.Application.NetObjects.Registry.Get34uFormSetting(Me.Application.Version.AppTitle, Me.cRegistryName, "Value_" & eFilterFields.Anzahl_Max, "")
-        Me.txtAnzahl_Maennlich.Value = Me.Application.NetObjects.Registry.Get34uFormSetting(Me.Application.Version.AppTitle, Me.cRegistryName, "Value_" & eFilterFields.Anzahl_Männlich, "")
+        Me.txtAnzahl_Maennlich.Value = Me.Application.NetObjects.Registry.Get34uFormSetting(Me.Application.Version.AppTitle, Me.cRegistryName, "Value_" & eFilterFields.Anzahl_Maennlich, "")
         Me.txtAnzahl_Weiblich.Value = Me.Application.NetObjects.Registry.Get34uFormSetting(Me.Application.Version.AppTitle, Me.cRegistryName, "Value_" & eFilterFields.Anzahl_Weiblich, "")
-        Me.txtAnzahl_Bluehend.Value = Me.Application.NetObjects.Registry.Get34uFormSetting(Me.Application.Version.AppTitle, Me.cRegistryName, "Value_" & eFilterFields.Anzahl_Blühend, "")
-        Me.txtAnzahl_NichtBluehend.Value = Me.Application.NetObjects.Registry.Get34uFormSetting(Me.Application.Version.AppTitle, Me.cRegistryName, "Value_" & eFilterFields.Anzahl_NichtBlühend, "")
-        Me.txtGeprueftAm.Value = Me.Application.NetObjects.Registry.Get34uFormSetting(Me.Application.Version.AppTitle, Me.cRegistryName, "Value_" & eFilterFields.Geprueft_Am, "")
-        Me.txtGeprueftVon.Value = Me.Application.NetObjects.Registry.Get34uFormSetting(Me.Application.Version.AppTitle, Me.cRegistryName, "Value_" & eFilterFields.Geprueft_Von, System.Guid.NewGuid().ToString)
-        Me.txtGeprueftInfo.Value = Me.Application.NetObjects.Registry.Get34uFormSetting(Me.Application.Version.AppTitle, Me.cRegistryName, "Value_" & eFilterFields.Geprueft_Info, "")
-        Me.txtFlagFilter.Value = Me.Application.NetObjects.Registry.Get34uFormSetting(Me.Application.Version.AppTitle, Me.cRegistryName, "Value_" & eFilterFields.FlagFilter, "-1")
+        Me.txtAnzahl_Bluehend.Value = Me.Application.NetObjects.Registry.Get34uFormSetting(Me.Application.Version.AppTitle, Me.cRegistryName, "Value_" & eFilterFields.Anzahl_Bluehend, "")
+        Me.txtAnzahl_NichtBluehend.Value = Me.Application.NetObjects.Registry.Get34uFormSetting(Me.Application.Version.AppTitle, Me.cRegistryName, "Value_" & eFilterFields.Anzahl_NichtBluehend, "")
+        Me.txtGeprueftAm.Value = Me.Application.NetObjects.Registry.Get34uFormSetting(Me.Application.Version.AppTitle, Me.cRegistryName, "Value_" & eFilterFields.GeprueftAm, "")
+        Me.txtGeprueftVon.Value = Me.Application.NetObjects.Registry.Get34uFormSetting(Me.Application.Version.AppTitle, Me.cRegistryName, "Value_" & eFilterFields.GeprueftVon, System.Guid.NewGuid().ToString)
+        Me.txtGeprueftInfo.Value = Me.Application.NetObjects.Registry.Get34uFormSetting(Me.Application.Version.AppTitle, Me.cRegistryName, "Value_" & eFilterFields.GeprueftInfo, "")
+        Me.txtFlagFilter.Value = Me.Application.NetObjects.Registry.Get34uFormSetting(Me.Application.Version.AppTitle, Me.cRegistryName, "Value_" & eFilterFields.Filtermarkierung, "-1")
 
         ' Saved filters belong to the database they were saved for. If the saved path differs from
         ' the current one, ignoring case and surrounding blanks, the restored values are cleared.

@@ -105,7 +105,7 @@ Partial Public Class ctlListeFilter
         ' does nothing.
         For Each oItem As eFilterFields In System.Enum.GetValues(GetType(eFilterFields))
             If (CInt(oTag) = oItem) Then
-                Me.Item(oItem) = Not (Item(oItem))
+                Me.IsVisible(oItem) = Not (IsVisible(oItem))
             End If
         Next
     End Sub

@@ -36,7 +36,7 @@ Partial Class ctlListeFilter
     End Sub
 
     Public Sub SearchGruppe()
-        Dim frmS As frmListSearch
+        Dim frmS As NORNERIO.Standard.Components.Forms.DevEx.frmListSearch
         Dim dtbl As DataTable = Nothing
         Dim indexCol As String = ""
         Dim _Title As String = "Suchen..."
@@ -44,15 +44,15 @@ Partial Class ctlListeFilter
         Dim SearchText As String = ""
         Dim SearchFilter As String = ""
 
-        dtbl = Application.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Artengruppen, False, 0, clsEnums.eAddInType.None, "", "")
-        indexCol = Application.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Artengruppen)
+        dtbl = Application.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Artengruppe, False, 0, clsEnums.eAddInType.Unbekannt, "", "")
+        indexCol = Application.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Artengruppe)
         _Title = "Nach einer Artengruppe filtern"
 
         ' Without the group list there is nothing to choose from, and the field is left as it
         ' was.
         If dtbl Is Nothing Then Return
 
-        frmS = New frmListSearch("", "")
+        frmS = New NORNERIO.Standard.Components.Forms.DevEx.frmListSearch("", "")
         Application.NetObjects.Functions.SetStyle_ListSearch(frmS, Application)
         With frmS
             .IsUseAlternatingRowColor = Application.Optionen.AppSettings.IsShowGrid2Farbig
@@ -93,7 +93,7 @@ Partial Class ctlListeFilter
                 ' before it is used.
                 If Global.NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(_ID_Gruppe) Then
                     If CInt(_ID_Gruppe) > 0 Then
-                        SearchText = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Gruppen, _ID_Gruppe, clsEnums.eSprache.Deutsch) & " (Artengruppe)"
+                        SearchText = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Artengruppen, _ID_Gruppe, clsEnums.eSprache.German) & " (Artengruppe)"
                         ' This condition names tblArten, so the query that receives this Tag
                         ' must include that table.
                         SearchFilter = "tblArten.ID_Gruppe=" & _ID_Gruppe
@@ -114,7 +114,7 @@ Partial Class ctlListeFilter
                             ' species whose SystemCode starts with the code of a mapped
                             ' species, which adds the subordinate species.
                             Select Case Application.Database.DBMS
-                                Case Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle, Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.AccessPostgreSQL
+                                Case Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle, Global.NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                                     SearchFilter = "tblDaten.ID_Art IN (SELECT a.ID_Art FROM tblArten a JOIN (SELECT tblArten.SystemCode FROM tblArten WHERE tblArten.ID_Art IN (SELECT tblArtengruppenMapping.ID_Art FROM tblArtengruppenMapping WHERE tblArtengruppenMapping.ID_SpezielleGruppe=" & _ID_Gruppe & ")) basis ON a.SystemCode LIKE basis.SystemCode || '%')"
                                 Case Else
                                     SearchFilter = "tblDaten.ID_Art IN (SELECT a.ID_Art FROM tblArten a JOIN (SELECT tblArten.SystemCode FROM tblArten WHERE tblArten.ID_Art IN (SELECT tblArtengruppenMapping.ID_Art FROM tblArtengruppenMapping WHERE tblArtengruppenMapping.ID_SpezielleGruppe=" & _ID_Gruppe & ")) basis ON a.SystemCode LIKE basis.SystemCode + '%')"
@@ -176,12 +176,12 @@ Partial Class ctlListeFilter
         Dim txt As String = ""
         Dim filtr As String = ""
 
-        If Application.Objects.Exists(clsApplication_Objects.eObjects.frmSearchArt) = False Then
+        If Application.Objects.Exists(clsApplication_Objects.eObjects.SearchArt) = False Then
             frmSearch = New frmSearchArt(Application)
-            Application.Objects.AddObject(clsApplication_Objects.eObjects.frmSearchArt, frmSearch)
+            Application.Objects.AddObject(clsApplication_Objects.eObjects.SearchArt, frmSearch)
         End If
 
-        frmSearch = Application.Objects.GetObject(clsApplication_Objects.eObjects.frmSearchArt)
+        frmSearch = Application.Objects.GetObject(clsApplication_Objects.eObjects.SearchArt)
 
         With frmSearch
             .UseFilterArtentyp = False

@@ -475,19 +475,23 @@ Partial Public Class ctlListeFilter
       ' this control.
       With Application.NetObjects.ComboBoxDatasets
         ' Each call refreshes one list type, and only the types named here are reloaded.
-        .Refresh(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Taxon)
+        ' set aside: no such list in clsComboBoxDatasets.eComboDatasetTyp
+        ' .Refresh(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Taxon)
         .Refresh(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Artengruppe)
         .Refresh(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Biotop)
-        .Refresh(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Nachweistypen)
-        .Refresh(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.MethodenMoosObservation)
-        .Refresh(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.MoosMethodenMoosObservation)
-        .Refresh(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.PflanzenMethodenMoosObservation)
+        .Refresh(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Nachweistyp)
+        ' set aside: no such list in clsComboBoxDatasets.eComboDatasetTyp
+        ' .Refresh(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.MethodenMoosObservation)
+        ' set aside: no such list in clsComboBoxDatasets.eComboDatasetTyp
+        ' .Refresh(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.MoosMethodenMoosObservation)
+        ' set aside: no such list in clsComboBoxDatasets.eComboDatasetTyp
+        ' .Refresh(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.PflanzenMethodenMoosObservation)
         .Refresh(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Verwendung)
         .Refresh(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Sammlung)
         .Refresh(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Herausgabe)
-        .Refresh(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Literaturquellen)
+        .Refresh(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Literatur)
         .Refresh(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Beobachter)
-        .Refresh(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Bestimmer)
+        .Refresh(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Beobachter)
         .Refresh(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Einheit)
         .Refresh(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Qualitaet)
         .Refresh(BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Herkunft)

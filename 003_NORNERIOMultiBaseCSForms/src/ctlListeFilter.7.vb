@@ -33,7 +33,7 @@ Partial Public Class ctlListeFilter
                 ' shares the same list object.
                 DisplayMember.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(DatasetTyp))
                 With txtBeobachter
-                    .Type = FilterTextBox.eType.Filter
+                    .Type = FilterTextBox.eType.DropDown
                     ' ParentForm is Nothing while the control is not yet on a form. OwnerForm
                     ' therefore only receives a form when this runs after the control has been
                     ' placed.
@@ -71,7 +71,7 @@ Partial Public Class ctlListeFilter
                 DisplayMember.Clear()
                 DisplayMember.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Herkunft))
                 With txtHerkunft
-                    .Type = FilterTextBox.eType.Filter
+                    .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Herkunft, True),
                           Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Herkunft),
@@ -90,7 +90,7 @@ Partial Public Class ctlListeFilter
             ' block behaves the same as the ones below that assign the literal "0". Nothing also
             ' matches "" here, so a Nothing argument becomes "0" as well.
             If sValue = "" Then sValue = 0
-            DatasetTyp = clsComboBoxDatasets.eComboDatasetTyp.TypNachweis
+            DatasetTyp = clsComboBoxDatasets.eComboDatasetTyp.Nachweistyp
             ' Only a missing table triggers the build here, and the cache state is not checked.
             ' Once the control holds a table, it is reused and only passed to ClearValues on later
             ' calls.
@@ -98,7 +98,7 @@ Partial Public Class ctlListeFilter
                 DisplayMember.Clear()
                 DisplayMember.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(DatasetTyp))
                 With txtNachweisTyp
-                    .Type = FilterTextBox.eType.Filter
+                    .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(DatasetTyp, True),
                           Application.NetObjects.ComboBoxDatasets.DisplayMember(DatasetTyp),
@@ -119,7 +119,7 @@ Partial Public Class ctlListeFilter
                 DisplayMember.Clear()
                 DisplayMember.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(DatasetTyp))
                 With txtGeschlecht
-                    .Type = FilterTextBox.eType.Filter
+                    .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(DatasetTyp, True),
                           Application.NetObjects.ComboBoxDatasets.DisplayMember(DatasetTyp),
@@ -140,7 +140,7 @@ Partial Public Class ctlListeFilter
                 DisplayMember.Clear()
                 DisplayMember.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(DatasetTyp))
                 With txtFundtyp
-                    .Type = FilterTextBox.eType.Filter
+                    .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(DatasetTyp, True),
                           Application.NetObjects.ComboBoxDatasets.DisplayMember(DatasetTyp),
@@ -156,12 +156,12 @@ Partial Public Class ctlListeFilter
         End If
         If Control Is txtQualitaet Then
             If sValue = "" Then sValue = 0
-            DatasetTyp = clsComboBoxDatasets.eComboDatasetTyp.Qualität
+            DatasetTyp = clsComboBoxDatasets.eComboDatasetTyp.Qualitaet
             If txtQualitaet.DataTable Is Nothing Then
                 DisplayMember.Clear()
                 DisplayMember.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(DatasetTyp))
                 With txtQualitaet
-                    .Type = FilterTextBox.eType.Filter
+                    .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(DatasetTyp, True),
                           Application.NetObjects.ComboBoxDatasets.DisplayMember(DatasetTyp),
@@ -182,7 +182,7 @@ Partial Public Class ctlListeFilter
                 DisplayMember.Clear()
                 DisplayMember.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(DatasetTyp))
                 With txtEinheit
-                    .Type = FilterTextBox.eType.Filter
+                    .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(DatasetTyp, True),
                           Application.NetObjects.ComboBoxDatasets.DisplayMember(DatasetTyp),
@@ -198,12 +198,12 @@ Partial Public Class ctlListeFilter
         End If
         If Control Is txtZusatzmodul Then
             If sValue = "" Then sValue = 0
-            DatasetTyp = clsComboBoxDatasets.eComboDatasetTyp.Zusatzmodul
+            DatasetTyp = clsComboBoxDatasets.eComboDatasetTyp.Zusatzmodule
             If txtZusatzmodul.DataTable Is Nothing Then
                 DisplayMember.Clear()
                 DisplayMember.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(DatasetTyp))
                 With txtZusatzmodul
-                    .Type = FilterTextBox.eType.Filter
+                    .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(DatasetTyp, True),
                           Application.NetObjects.ComboBoxDatasets.DisplayMember(DatasetTyp),
@@ -227,7 +227,7 @@ Partial Public Class ctlListeFilter
                 DisplayMember.Clear()
                 DisplayMember.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(DatasetTyp))
                 With txtBestimmer
-                    .Type = FilterTextBox.eType.Filter
+                    .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(DatasetTyp, True),
                           Application.NetObjects.ComboBoxDatasets.DisplayMember(DatasetTyp),
@@ -250,7 +250,7 @@ Partial Public Class ctlListeFilter
                 DisplayMember.Clear()
                 DisplayMember.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(DatasetTyp))
                 With txtGeprueftVon
-                    .Type = FilterTextBox.eType.Filter
+                    .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(DatasetTyp, True),
                           Application.NetObjects.ComboBoxDatasets.DisplayMember(DatasetTyp),
@@ -268,12 +268,12 @@ Partial Public Class ctlListeFilter
             ' This list defaults to "-1" rather than "0", so an empty value selects the "-1" row,
             ' which AddValue supplies if the lookup data lack it.
             If sValue = "" Then sValue = "-1"
-            DatasetTyp = clsComboBoxDatasets.eComboDatasetTyp.FlagFilter
+            DatasetTyp = clsComboBoxDatasets.eComboDatasetTyp.JaNein
             If txtFlagFilter.DataTable Is Nothing Then
                 DisplayMember.Clear()
                 DisplayMember.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(DatasetTyp))
                 With txtFlagFilter
-                    .Type = FilterTextBox.eType.Filter
+                    .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(DatasetTyp, True),
                           Application.NetObjects.ComboBoxDatasets.DisplayMember(DatasetTyp),
@@ -298,7 +298,7 @@ Partial Public Class ctlListeFilter
                 DisplayMember.Clear()
                 DisplayMember.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(DatasetTyp))
                 With txtBiotop
-                    .Type = FilterTextBox.eType.Filter
+                    .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(DatasetTyp, True),
                           Application.NetObjects.ComboBoxDatasets.DisplayMember(DatasetTyp),
@@ -316,12 +316,12 @@ Partial Public Class ctlListeFilter
             ' Same Nothing-to-empty conversion as the biotope filter; the region list uses the
             ' Zielgebiet dataset.
             If sValue = "" Then sValue = ""
-            DatasetTyp = clsComboBoxDatasets.eComboDatasetTyp.Zielgebiet
+            DatasetTyp = clsComboBoxDatasets.eComboDatasetTyp.Region
             If txtRegion.DataTable Is Nothing Then
                 DisplayMember.Clear()
                 DisplayMember.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(DatasetTyp))
                 With txtRegion
-                    .Type = FilterTextBox.eType.Filter
+                    .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(DatasetTyp, True),
                           Application.NetObjects.ComboBoxDatasets.DisplayMember(DatasetTyp),
@@ -343,7 +343,7 @@ Partial Public Class ctlListeFilter
                 DisplayMember.Clear()
                 DisplayMember.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(DatasetTyp))
                 With txtHerausgabe
-                    .Type = FilterTextBox.eType.Filter
+                    .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(DatasetTyp, True),
                           Application.NetObjects.ComboBoxDatasets.DisplayMember(DatasetTyp),
@@ -364,7 +364,7 @@ Partial Public Class ctlListeFilter
                 DisplayMember.Clear()
                 DisplayMember.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(DatasetTyp))
                 With txtVerwendung
-                    .Type = FilterTextBox.eType.Filter
+                    .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(DatasetTyp, True),
                           Application.NetObjects.ComboBoxDatasets.DisplayMember(DatasetTyp),
@@ -380,12 +380,12 @@ Partial Public Class ctlListeFilter
         End If
         If Control Is txtQuartier Then
             If sValue = "" Then sValue = "0"
-            DatasetTyp = clsComboBoxDatasets.eComboDatasetTyp.Quartier
+            DatasetTyp = clsComboBoxDatasets.eComboDatasetTyp.Quartiertyp
             If txtQuartier.DataTable Is Nothing Then
                 DisplayMember.Clear()
                 DisplayMember.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(DatasetTyp))
                 With txtQuartier
-                    .Type = FilterTextBox.eType.Filter
+                    .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(DatasetTyp, True),
                           Application.NetObjects.ComboBoxDatasets.DisplayMember(DatasetTyp),
@@ -403,12 +403,12 @@ Partial Public Class ctlListeFilter
             ' The source filter also keeps the empty string as its default, including for a
             ' Nothing argument.
             If sValue = "" Then sValue = ""
-            DatasetTyp = clsComboBoxDatasets.eComboDatasetTyp.QuellenAngabe
+            DatasetTyp = clsComboBoxDatasets.eComboDatasetTyp.Quelle
             If txtQuelle.DataTable Is Nothing Then
                 DisplayMember.Clear()
                 DisplayMember.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(DatasetTyp))
                 With txtQuelle
-                    .Type = FilterTextBox.eType.Filter
+                    .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(DatasetTyp, True),
                           Application.NetObjects.ComboBoxDatasets.DisplayMember(DatasetTyp),
@@ -424,12 +424,12 @@ Partial Public Class ctlListeFilter
         End If
         If Control Is txtReproduktion Then
             If sValue = "" Then sValue = "0"
-            DatasetTyp = clsComboBoxDatasets.eComboDatasetTyp.ReproduktionsStufe
+            DatasetTyp = clsComboBoxDatasets.eComboDatasetTyp.Reproduktion
             If txtReproduktion.DataTable Is Nothing Then
                 DisplayMember.Clear()
                 DisplayMember.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(DatasetTyp))
                 With txtReproduktion
-                    .Type = FilterTextBox.eType.Filter
+                    .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(DatasetTyp, True),
                           Application.NetObjects.ComboBoxDatasets.DisplayMember(DatasetTyp),
@@ -452,7 +452,7 @@ Partial Public Class ctlListeFilter
                 DisplayMember.Clear()
                 DisplayMember.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(DatasetTyp))
                 With txtSammlung
-                    .Type = FilterTextBox.eType.Filter
+                    .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(DatasetTyp, True),
                           Application.NetObjects.ComboBoxDatasets.DisplayMember(DatasetTyp),
@@ -468,12 +468,12 @@ Partial Public Class ctlListeFilter
         End If
         If Control Is txtToleranz Then
             If sValue = "" Then sValue = "0"
-            DatasetTyp = clsComboBoxDatasets.eComboDatasetTyp.Toleranzwerte
+            DatasetTyp = clsComboBoxDatasets.eComboDatasetTyp.Toleranz
             If txtToleranz.DataTable Is Nothing Then
                 DisplayMember.Clear()
                 DisplayMember.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(DatasetTyp))
                 With txtToleranz
-                    .Type = FilterTextBox.eType.Filter
+                    .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(DatasetTyp, True),
                           Application.NetObjects.ComboBoxDatasets.DisplayMember(DatasetTyp),
@@ -494,7 +494,7 @@ Partial Public Class ctlListeFilter
                 DisplayMember.Clear()
                 DisplayMember.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(DatasetTyp))
                 With txtVerhalten
-                    .Type = FilterTextBox.eType.Filter
+                    .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(DatasetTyp, True),
                           Application.NetObjects.ComboBoxDatasets.DisplayMember(DatasetTyp),

@@ -106,7 +106,7 @@ Partial Public Class ctlListeFilter
         If Me(eFilterFields.Nachweistyp) Then
             ' "0" means no selection, and non-numeric text is ignored. The number goes into the
             ' condition as typed.
-            If IsNumber(txtNachweisTyp.Value.Trim) = True Then
+            If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(txtNachweisTyp.Value.Trim) = True Then
                 If txtNachweisTyp.Value.Trim <> "0" Then
                     oQuery.AddQuery("tblDaten.ID_Nachweistyp=" & txtNachweisTyp.Value.Trim)
                 End If
@@ -114,7 +114,7 @@ Partial Public Class ctlListeFilter
         End If
 
         If Me(eFilterFields.Reproduktion) Then
-            If IsNumber(txtReproduktion.Value.Trim) = True Then
+            If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(txtReproduktion.Value.Trim) = True Then
                 If txtReproduktion.Value.Trim <> "0" Then
                     oQuery.AddQuery("tblDaten.ID_Reproduktion=" & txtReproduktion.Value.Trim)
                 End If
@@ -122,7 +122,7 @@ Partial Public Class ctlListeFilter
         End If
 
         If Me(eFilterFields.Verhalten) Then
-            If IsNumber(txtVerhalten.Value.Trim) = True Then
+            If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(txtVerhalten.Value.Trim) = True Then
                 If txtVerhalten.Value.Trim <> "0" Then
                     oQuery.AddQuery("tblDaten.ID_Verhalten=" & txtVerhalten.Value.Trim)
                 End If
@@ -130,7 +130,7 @@ Partial Public Class ctlListeFilter
         End If
 
         If Me(eFilterFields.Herausgabe) Then
-            If IsNumber(txtHerausgabe.Value.Trim) = True Then
+            If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(txtHerausgabe.Value.Trim) = True Then
                 If txtHerausgabe.Value.Trim <> "0" Then
                     oQuery.AddQuery("tblDaten.ID_Herausgabegenauigkeit=" & txtHerausgabe.Value.Trim)
                 End If
@@ -138,7 +138,7 @@ Partial Public Class ctlListeFilter
         End If
 
         If Me(eFilterFields.Verwendung) Then
-            If IsNumber(txtVerwendung.Value.Trim) = True Then
+            If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(txtVerwendung.Value.Trim) = True Then
                 If txtVerwendung.Value.Trim <> "0" Then
                     oQuery.AddQuery("tblDaten.ID_Verwendung=" & txtVerwendung.Value.Trim)
                 End If
@@ -146,7 +146,7 @@ Partial Public Class ctlListeFilter
         End If
 
         If Me(eFilterFields.MTB) Then
-            If IsNumber(txtMTB.Value.Trim) = True Then
+            If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(txtMTB.Value.Trim) = True Then
                 If txtMTB.Value.Trim <> "0" Then
                     oQuery.AddQuery("tblDaten.MTB=" & txtMTB.Value.Trim)
                 End If
@@ -154,7 +154,7 @@ Partial Public Class ctlListeFilter
         End If
 
         If Me(eFilterFields.Toleranz) Then
-            If IsNumber(txtToleranz.Value.Trim) = True Then
+            If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(txtToleranz.Value.Trim) = True Then
                 If txtToleranz.Value.Trim <> "0" Then
                     oQuery.AddQuery("tblDaten.ID_Toleranz=" & txtToleranz.Value.Trim)
                 End If
@@ -162,7 +162,7 @@ Partial Public Class ctlListeFilter
         End If
 
         If Me(eFilterFields.Qualitaet) Then
-            If IsNumber(txtQualitaet.Value.Trim) = True Then
+            If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(txtQualitaet.Value.Trim) = True Then
                 If txtQualitaet.Value.Trim <> "0" Then
                     oQuery.AddQuery("tblDaten.ID_Qualitaet=" & txtQualitaet.Value.Trim)
                 End If
@@ -170,7 +170,7 @@ Partial Public Class ctlListeFilter
         End If
 
         If Me(eFilterFields.Einheit) Then
-            If IsNumber(txtEinheit.Value.Trim) = True Then
+            If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(txtEinheit.Value.Trim) = True Then
                 If txtEinheit.Value.Trim <> "0" Then
                     oQuery.AddQuery("tblDaten.ID_Einheit=" & txtEinheit.Value.Trim)
                 End If
@@ -178,7 +178,7 @@ Partial Public Class ctlListeFilter
         End If
 
         If Me(eFilterFields.Zusatzmodul) Then
-            If IsNumber(txtZusatzmodul.Value.Trim) = True Then
+            If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(txtZusatzmodul.Value.Trim) = True Then
                 If txtZusatzmodul.Value.Trim <> "0" Then
                     oQuery.AddQuery("tblDaten.ID_AddIn=" & txtZusatzmodul.Value.Trim)
                 End If
@@ -186,7 +186,7 @@ Partial Public Class ctlListeFilter
         End If
 
         If Me(eFilterFields.Quartier) Then
-            If IsNumber(txtQuartier.Value.Trim) = True Then
+            If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(txtQuartier.Value.Trim) = True Then
                 If txtQuartier.Value.Trim <> "0" Then
                     oQuery.AddQuery("tblDaten.ID_Quartiertyp=" & txtQuartier.Value.Trim)
                 End If
@@ -194,7 +194,7 @@ Partial Public Class ctlListeFilter
         End If
 
         If Me(eFilterFields.Fundtyp) Then
-            If IsNumber(txtFundtyp.Value.Trim) = True Then
+            If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(txtFundtyp.Value.Trim) = True Then
                 If txtFundtyp.Value.Trim <> "0" Then
                     oQuery.AddQuery("tblDaten.ID_Fundtyp=" & txtFundtyp.Value.Trim)
                 End If
@@ -202,7 +202,7 @@ Partial Public Class ctlListeFilter
         End If
 
         If Me(eFilterFields.Geschlecht) Then
-            If IsNumber(txtGeschlecht.Value.Trim) = True Then
+            If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(txtGeschlecht.Value.Trim) = True Then
                 If txtGeschlecht.Value.Trim <> "0" Then
                     ' This condition names tblDatenZusatz rather than tblDaten, so the query it is
                     ' applied to has to include that table.
@@ -213,13 +213,13 @@ Partial Public Class ctlListeFilter
 
         'Filtermarkierung
         If Me(eFilterFields.Filtermarkierung) Then
-            If IsNumber(txtFlagFilter.Value.Trim) = True Then
+            If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(txtFlagFilter.Value.Trim) = True Then
                 ' Only the value 1 adds a condition. Every other value leaves the marking
                 ' unfiltered.
                 Select Case CInt(txtFlagFilter.Value.Trim)
                     Case 1      'markierte Datensätze
                         Select Case Me.Application.Database.DBMS
-                            Case eDBMS.MicrosoftAccess, eDBMS.MySQL, eDBMS.MicrosoftSQL, eDBMS.PostgreSQL
+                            Case eDBMS.eAccess, eDBMS.eMySQL, eDBMS.eSQLServer, eDBMS.ePostGreSQL
                                 ' For these database systems the mark is read from the filter
                                 ' table of the database, not from tblDaten.
                                 oQuery.AddQuery(Me.Application.Database.FilterTable & ".Flag_Filter=1")
@@ -241,7 +241,7 @@ Partial Public Class ctlListeFilter
             stRel = GetRelation(stText)
             stText = stText.Trim.Replace(stRel, "")
 
-            If IsNumber(stText) = True Then
+            If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(stText) = True Then
                 oQuery.AddQuery("tblDaten.Anzahl_Min" & stRel & stText)
             End If
         End If
@@ -252,7 +252,7 @@ Partial Public Class ctlListeFilter
             stRel = GetRelation(stText)
             stText = stText.Trim.Replace(stRel, "")
 
-            If IsNumber(stText) = True Then
+            If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(stText) = True Then
                 oQuery.AddQuery("tblDaten.Anzahl_Max" & stRel & stText)
             End If
         End If
@@ -263,7 +263,7 @@ Partial Public Class ctlListeFilter
             stRel = GetRelation(stText)
             stText = stText.Trim.Replace(stRel, "")
 
-            If IsNumber(stText) = True Then
+            If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(stText) = True Then
                 oQuery.AddQuery("tblDaten.AnzahlMaennl" & stRel & stText)
             End If
         End If
@@ -274,7 +274,7 @@ Partial Public Class ctlListeFilter
             stRel = GetRelation(stText)
             stText = stText.Trim.Replace(stRel, "")
 
-            If IsNumber(stText) = True Then
+            If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(stText) = True Then
                 oQuery.AddQuery("tblDaten.AnzahlWeibl" & stRel & stText)
             End If
         End If
@@ -285,7 +285,7 @@ Partial Public Class ctlListeFilter
             stRel = GetRelation(stText)
             stText = stText.Trim.Replace(stRel, "")
 
-            If IsNumber(stText) = True Then
+            If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(stText) = True Then
                 oQuery.AddQuery("tblDaten.AnzahlBluehend" & stRel & stText)
             End If
         End If
@@ -296,7 +296,7 @@ Partial Public Class ctlListeFilter
             stRel = GetRelation(stText)
             stText = stText.Trim.Replace(stRel, "")
 
-            If IsNumber(stText) = True Then
+            If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(stText) = True Then
                 oQuery.AddQuery("tblDaten.AnzahlNichtBluehend" & stRel & stText)
             End If
         End If
@@ -308,7 +308,7 @@ Partial Public Class ctlListeFilter
                 ' SQL Server and PostgreSQL both sides are uppercased so that the match ignores
                 ' case. Other systems use LIKE unchanged.
                 Select Case Me.Application.Database.DBMS
-                    Case eDBMS.MicrosoftSQL, eDBMS.PostgreSQL
+                    Case eDBMS.eSQLServer, eDBMS.ePostGreSQL
                         oQuery.AddQuery("UPPER(tblDaten.Ortsbezeichnung) LIKE UPPER('" & txtOrtsbezeichnung.Value.Trim.Replace("'", "''") & "')")
                     Case Else
                         oQuery.AddQuery("tblDaten.Ortsbezeichnung LIKE '" & txtOrtsbezeichnung.Value.Trim.Replace("'", "''") & "'")
@@ -319,7 +319,7 @@ Partial Public Class ctlListeFilter
         If Me(eFilterFields.Quelle) Then
             If txtQuelle.Value.Trim <> "" Then
                 Select Case Me.Application.Database.DBMS
-                    Case eDBMS.MicrosoftSQL, eDBMS.PostgreSQL
+                    Case eDBMS.eSQLServer, eDBMS.ePostGreSQL
                         oQuery.AddQuery("UPPER(tblDaten.Quelle) LIKE UPPER('" & txtQuelle.Value.Trim.Replace("'", "''") & "')")
                     Case Else
                         oQuery.AddQuery("tblDaten.Quelle LIKE '" & txtQuelle.Value.Trim.Replace("'", "''") & "'")
@@ -330,7 +330,7 @@ Partial Public Class ctlListeFilter
         If Me(eFilterFields.Biotop) Then
             If txtBiotop.Value.Trim <> "" Then
                 Select Case Me.Application.Database.DBMS
-                    Case eDBMS.MicrosoftSQL, eDBMS.PostgreSQL
+                    Case eDBMS.eSQLServer, eDBMS.ePostGreSQL
                         oQuery.AddQuery("UPPER(tblDaten.Biotop) LIKE UPPER('" & txtBiotop.Value.Trim.Replace("'", "''") & "')")
                     Case Else
                         oQuery.AddQuery("tblDaten.Biotop LIKE '" & txtBiotop.Value.Trim.Replace("'", "''") & "'")
@@ -341,7 +341,7 @@ Partial Public Class ctlListeFilter
         If Me(eFilterFields.Region) Then
             If txtRegion.Value.Trim <> "" Then
                 Select Case Me.Application.Database.DBMS
-                    Case eDBMS.MicrosoftSQL, eDBMS.PostgreSQL
+                    Case eDBMS.eSQLServer, eDBMS.ePostGreSQL
                         oQuery.AddQuery("UPPER(tblDaten.Region) LIKE UPPER('" & txtRegion.Value.Trim.Replace("'", "''") & "')")
                     Case Else
                         oQuery.AddQuery("tblDaten.Region LIKE '" & txtRegion.Value.Trim.Replace("'", "''") & "'")
@@ -353,7 +353,7 @@ Partial Public Class ctlListeFilter
         If Me(eFilterFields.WeitereBeobachter) Then
             If txtWeitereBeobachter.Value.Trim <> "" Then
                 Select Case Me.Application.Database.DBMS
-                    Case eDBMS.MicrosoftSQL, eDBMS.PostgreSQL
+                    Case eDBMS.eSQLServer, eDBMS.ePostGreSQL
                         oQuery.AddQuery("UPPER(tblDatenZusatz.WeitereBeobachter) LIKE UPPER('" & txtWeitereBeobachter.Value.Trim.Replace("'", "''") & "')")
                     Case Else
                         oQuery.AddQuery("tblDatenZusatz.WeitereBeobachter LIKE '" & txtWeitereBeobachter.Value.Trim.Replace("'", "''") & "'")
@@ -364,7 +364,7 @@ Partial Public Class ctlListeFilter
         If Me(eFilterFields.Bemerkung) Then
             If txtBemerkung.Value.Trim <> "" Then
                 Select Case Me.Application.Database.DBMS
-                    Case eDBMS.MicrosoftSQL, eDBMS.PostgreSQL
+                    Case eDBMS.eSQLServer, eDBMS.ePostGreSQL
                         oQuery.AddQuery("UPPER(tblDaten.Bemerkung) LIKE UPPER('" & txtBemerkung.Value.Trim.Replace("'", "''") & "')")
                     Case Else
                         oQuery.AddQuery("tblDaten.Bemerkung LIKE '" & txtBemerkung.Value.Trim.Replace("'", "''") & "'")
@@ -375,7 +375,7 @@ Partial Public Class ctlListeFilter
         If Me(eFilterFields.GeprueftInfo) Then
             If txtGeprueftInfo.Value.Trim <> "" Then
                 Select Case Me.Application.Database.DBMS
-                    Case eDBMS.MicrosoftSQL, eDBMS.PostgreSQL
+                    Case eDBMS.eSQLServer, eDBMS.ePostGreSQL
                         oQuery.AddQuery("UPPER(tblDaten.Geprueft_Info) LIKE UPPER('" & txtGeprueftInfo.Value.Trim.Replace("'", "''") & "')")
                     Case Else
                         oQuery.AddQuery("tblDaten.Geprueft_Info LIKE '" & txtGeprueftInfo.Value.Trim.Replace("'", "''") & "'")
@@ -407,7 +407,7 @@ Partial Public Class ctlListeFilter
                 ' gives Datum >= 5.3.2020 AND Datum < 6.3.2020.
                 If IsDate(txtDatum.Value) = True Then
                     oQuery.AddQuery(
-                         "(tblDaten.Datum >= " & FormatDate(txtDatum.Value, Me.Application.Database.OLEDBConnection) & " AND " &
+                         "(tblDaten.Datum >= " & FormatDate(CDate(txtDatum.Value), Me.Application.Database.OLEDBConnection) & " AND " &
                          "tblDaten.Datum < " & FormatDate(CDate(txtDatum.Value).AddDays(1), Me.Application.Database.OLEDBConnection) & ")")
                 Else
                     ' Otherwise the entry is read as a range "from-to". Each end is optional and
@@ -439,7 +439,7 @@ Partial Public Class ctlListeFilter
                 ' Same rules as for Datum, applied to Datum_GeprueftAm: a single day becomes a
                 ' one-day range, and "from-to" includes the whole last day.
                 If IsDate(txtGeprueftAm.Value) = True Then
-                    oQuery.AddQuery("(tblDaten.Datum_GeprueftAm >= " & FormatDate(txtGeprueftAm.Value, Me.Application.Database.OLEDBConnection) & " AND " &
+                    oQuery.AddQuery("(tblDaten.Datum_GeprueftAm >= " & FormatDate(CDate(txtGeprueftAm.Value), Me.Application.Database.OLEDBConnection) & " AND " &
                                     "tblDaten.Datum_GeprueftAm < " & FormatDate(CDate(txtGeprueftAm.Value).AddDays(1), Me.Application.Database.OLEDBConnection) & ")")
                 Else
                     Dim Datum = txtGeprueftAm.Value.Trim.Split("-")
@@ -464,7 +464,7 @@ Partial Public Class ctlListeFilter
 
         If Me(eFilterFields.Jahr) Then
             If txtJahr.Value.Trim <> "" Then
-                If IsNumber(txtJahr.Value) = True Then
+                If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(txtJahr.Value) = True Then
                     ' Years are only accepted from 1753 to 9999. Any value outside that span adds
                     ' nothing.
                     If CInt(txtJahr.Value) > 1752 And CInt(txtJahr.Value) < 10000 Then
@@ -479,18 +479,18 @@ Partial Public Class ctlListeFilter
 
                     Select Case Jahr.Length
                         Case 1
-                            If IsNumber(Jahr(0).Trim) = True Then
+                            If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(Jahr(0).Trim) = True Then
                                 If CInt(Jahr(0).Trim) > 1752 And CInt(Jahr(0).Trim) < 10000 Then
                                     oQuery.AddQuery("tblDaten.Jahr >= " & CInt(Jahr(0).Trim))
                                 End If
                             End If
                         Case 2
-                            If IsNumber(Jahr(0).Trim) = True Then
+                            If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(Jahr(0).Trim) = True Then
                                 If CInt(Jahr(0).Trim) > 1752 And CInt(Jahr(0).Trim) < 10000 Then
                                     oQuery.AddQuery("tblDaten.Jahr >= " & CInt(Jahr(0).Trim))
                                 End If
                             End If
-                            If IsNumber(Jahr(1).Trim) = True Then
+                            If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(Jahr(1).Trim) = True Then
                                 If CInt(Jahr(1).Trim) > 1752 And CInt(Jahr(1).Trim) < 10000 Then
                                     oQuery.AddQuery("tblDaten.Jahr <= " & CInt(Jahr(1).Trim))
                                 End If

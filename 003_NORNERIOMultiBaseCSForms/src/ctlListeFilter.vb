@@ -14,7 +14,7 @@ Partial Public Class ctlListeFilter
     ''' <summary>
     ''' Stays Nothing until the host assigns it.
     ''' </summary>
-    Public Property Application As clsApplication = Nothing
+    Private _Application As clsApplication = Nothing
 
     ''' <summary>
     ''' Designer fields stay Nothing until InitializeComponent has run.

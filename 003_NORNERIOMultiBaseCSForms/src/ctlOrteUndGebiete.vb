@@ -37,8 +37,8 @@ Public Class ctlOrteUndGebiete
     ''' </summary>
     Private _IsShowFilterBar As Boolean = False
     Private _IsShowSQLFilter As Boolean = False
-    Private WithEvents _Import As clsImport
-    Private WithEvents _Export As clsExport
+    Private WithEvents _Import As Interfaces.clsImport
+    Private WithEvents _Export As Interfaces.clsExport
     Private _EditLockStatus As frmEditLockStatus = Nothing
     ''' <summary>
     ''' This is set by the edit-form handlers to the last place they reported.
@@ -164,7 +164,7 @@ Public Class ctlOrteUndGebiete
     ''' </summary>
     Private ReadOnly Property SearchRegionen() As frmSearchRegion
         Get
-            Dim Objekt As clsApplication_Objects.eObjects = clsApplication_Objects.eObjects.frmListSearchRegionen
+            Dim Objekt As clsApplication_Objects.eObjects = clsApplication_Objects.eObjects.SearchRegion
             Dim FRegion As frmSearchRegion
 
             If Not _App.Objects.Exists(Objekt) Then
@@ -183,11 +183,11 @@ Public Class ctlOrteUndGebiete
     Private ReadOnly Property SearchOrte As frmSearchOrte
         Get
             If _frmSearchOrte Is Nothing Then
-                If Not _App.Objects.Exists(clsApplication_Objects.eObjects.frmListSearchOrte) Then
+                If Not _App.Objects.Exists(clsApplication_Objects.eObjects.SearchOrt) Then
                     Dim FOrte As New frmSearchOrte(_App, "", "")
-                    _App.Objects.AddObject(clsApplication_Objects.eObjects.frmListSearchOrte, FOrte)
+                    _App.Objects.AddObject(clsApplication_Objects.eObjects.SearchOrt, FOrte)
                 End If
-                _frmSearchOrte = CType(_App.Objects.GetObject(clsApplication_Objects.eObjects.frmListSearchOrte), frmSearchOrte)
+                _frmSearchOrte = CType(_App.Objects.GetObject(clsApplication_Objects.eObjects.SearchOrt), frmSearchOrte)
             End If
 
             With _frmSearchOrte
@@ -314,14 +314,14 @@ Public Class ctlOrteUndGebiete
     ''' </summary>
     Public Property GUID_SelectedOrt() As String
         Get
-            If DisplayType = eOrteDisplayType.Liste Then
+            If DisplayType = eOrteDisplayType.List Then
                 GUID_SelectedOrt = Gebiete_List.GUID_Ort_Selected
             Else
                 GUID_SelectedOrt = Gebiete_Tree.GUID_Ort_Selected
             End If
         End Get
         Set(ByVal Value As String)
-            If DisplayType = eOrteDisplayType.Liste Then
+            If DisplayType = eOrteDisplayType.List Then
                 Gebiete_List.GUID_Ort_Selected = Value
             Else
                 Gebiete_Tree.GUID_Ort_Selected = Value
@@ -336,7 +336,7 @@ Public Class ctlOrteUndGebiete
     Public Property DisplayType() As eOrteDisplayType
         Get
             If _App Is Nothing Then
-                DisplayType = eOrteDisplayType.Baum
+                DisplayType = eOrteDisplayType.Tree
             Else
                 DisplayType = CType(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "DisplayType", CStr(1)), eOrteDisplayType)
             End If
@@ -383,9 +383,9 @@ Public Class ctlOrteUndGebiete
         Get
             List_NumFilteredRows = 0
             Select Case DisplayType
-                Case eOrteDisplayType.Liste
+                Case eOrteDisplayType.List
                     List_NumFilteredRows = Gebiete_List.NumFilteredRows
-                Case eOrteDisplayType.Baum
+                Case eOrteDisplayType.Tree
                     List_NumFilteredRows = Gebiete_Tree.NumRows
             End Select
         End Get
@@ -413,9 +413,9 @@ Public Class ctlOrteUndGebiete
         Get
             List_NumRows = 0
             Select Case DisplayType
-                Case eOrteDisplayType.Liste
+                Case eOrteDisplayType.List
                     List_NumRows = Gebiete_List.NumRows
-                Case eOrteDisplayType.Baum
+                Case eOrteDisplayType.Tree
                     List_NumRows = Gebiete_Tree.NumRows
             End Select
         End Get
@@ -427,7 +427,7 @@ Public Class ctlOrteUndGebiete
     Public ReadOnly Property List_NumColumns() As Integer
         Get
             Select Case DisplayType
-                Case eOrteDisplayType.Liste
+                Case eOrteDisplayType.List
                     List_NumColumns = Gebiete_List.NumColumns
                 Case Else
                     List_NumColumns = 2
@@ -439,9 +439,9 @@ Public Class ctlOrteUndGebiete
         Get
             List_NumSelected = 0
             Select Case DisplayType
-                Case eOrteDisplayType.Liste
+                Case eOrteDisplayType.List
                     List_NumSelected = Gebiete_List.NumSelected
-                Case eOrteDisplayType.Baum
+                Case eOrteDisplayType.Tree
                     List_NumSelected = Gebiete_Tree.NumSelected
             End Select
         End Get
@@ -561,11 +561,11 @@ Public Class ctlOrteUndGebiete
     ''' </summary>
     Private Sub RefreshDesign()
         Select Case DisplayType
-            Case eOrteDisplayType.Liste
+            Case eOrteDisplayType.List
                 Gebiete_List.Visible = True
                 Gebiete_Tree.Visible = False
                 Init_List()
-            Case eOrteDisplayType.Baum
+            Case eOrteDisplayType.Tree
                 Gebiete_List.Visible = False
                 Gebiete_Tree.Visible = True
                 Init_Tree()
@@ -638,7 +638,7 @@ Public Class ctlOrteUndGebiete
 
         Gebiete_List.Application = _App
         Select Case _App.Version.AppEdition
-            Case eAppEdition.Professionell
+            Case eAppEdition.NoSpecificEdition
                 Gebiete_List.Include_Ortstypen = True
                 Gebiete_List.Include_Regionen = True
             Case Else
@@ -680,9 +680,9 @@ Public Class ctlOrteUndGebiete
 
     Public Sub SelectAll()
         Select Case DisplayType
-            Case eOrteDisplayType.Liste
+            Case eOrteDisplayType.List
                 Gebiete_List.SelectAll()
-            Case eOrteDisplayType.Baum
+            Case eOrteDisplayType.Tree
                 Gebiete_Tree.SelectAll()
         End Select
     End Sub
@@ -692,9 +692,9 @@ Public Class ctlOrteUndGebiete
     ''' </summary>
     Public Sub SelectOrt(ByVal GUID_Ort As String)
         Select Case DisplayType
-            Case eOrteDisplayType.Liste
+            Case eOrteDisplayType.List
                 Gebiete_List.GUID_Ort_Selected = GUID_Ort
-            Case eOrteDisplayType.Baum
+            Case eOrteDisplayType.Tree
                 Gebiete_Tree.GUID_Ort_Selected = GUID_Ort
         End Select
     End Sub
@@ -724,7 +724,7 @@ Public Class ctlOrteUndGebiete
 
         ' A usage sum of zero means nothing refers to the place, so it is deleted directly.
         If Ort.UseStatus.Sum = 0 Then
-            If Ort.Delete() Then
+            If Ort.Delete("", False) Then
                 Gebiete_Tree.DeleteItem(GUID_Ort)
                 Gebiete_List.DeleteItem(GUID_Ort)
 
@@ -796,7 +796,7 @@ Public Class ctlOrteUndGebiete
         If SearchShapeItems.Count <= 0 Then Exit Sub
 
         Ort = New clsOrt(_App, GUID_Ort)
-        Ort.SetNewGeometry(SearchShapeItems(0).Geometry)
+        Ort.SetNewGeometry(SearchShapeItems(0).Geometry, 4326)
 
         If Ort.Store() Then
             Gebiete_Tree.UpdateItem(GUID_Ort, Ort)
@@ -814,13 +814,13 @@ Public Class ctlOrteUndGebiete
 
     Private Sub Gebiete_Tree_SetNewGeometrieByGPX(ByVal GUID_Ort As String) Handles Gebiete_Tree.SetNewGeometrieByGPX,
                                                                                      Gebiete_List.SetNewGeometrieByGPX
-        Dim MyFrm As frmAssiSelectGPXObject
+        Dim MyFrm As Assistents.DevEx.frmAssiSelectGPXObject
         Dim Ort As clsOrt
 
         If Not CanEdit(GUID_Ort) Then Exit Sub
 
-        MyFrm = New frmAssiSelectGPXObject(_App)
-        MyFrm.Modus = frmAssiSelectGPXObject.eModus.GPXFile
+        MyFrm = New Assistents.DevEx.frmAssiSelectGPXObject(_App)
+        MyFrm.Modus = Assistents.DevEx.frmAssiSelectGPXObject.eModus.GPX
 
         If MyFrm.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
 
@@ -852,13 +852,13 @@ Public Class ctlOrteUndGebiete
 
     Private Sub Gebiete_Tree_SetNewGeometrieByKML(ByVal GUID_Ort As String) Handles Gebiete_Tree.SetNewGeometrieByKML,
                                                                                     Gebiete_List.SetNewGeometrieByKML
-        Dim MyFrm As frmAssiSelectGPXObject
+        Dim MyFrm As Assistents.DevEx.frmAssiSelectGPXObject
         Dim Ort As clsOrt
 
         If Not CanEdit(GUID_Ort) Then Exit Sub
 
-        MyFrm = New frmAssiSelectGPXObject(_App)
-        MyFrm.Modus = frmAssiSelectGPXObject.eModus.KMLFile
+        MyFrm = New Assistents.DevEx.frmAssiSelectGPXObject(_App)
+        MyFrm.Modus = Assistents.DevEx.frmAssiSelectGPXObject.eModus.KML
 
         If MyFrm.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
 
@@ -898,13 +898,13 @@ Public Class ctlOrteUndGebiete
 
         ' Rights are checked against the owner of the parent place, since the new places are
         ' created below it.
-        If Not _App.User.HasRights(eUserRights.Data, _App.User.GetGUID_User(GUID_Ort, clsUser.eTableType.Orte), Msg) Then
+        If Not _App.User.HasRights(eUserRights.eAddNewOrt, _App.User.GetGUID_User(GUID_Ort, clsUser.eTableType.Orte), Msg) Then
             MessageBox.Show(Msg, _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
 
-        Dim MyFrm As New frmAssiImportGPX(_App)
-        MyFrm.Modus = frmAssiImportGPX.eModus.KMLFile
+        Dim MyFrm As New Assistents.DevEx.frmAssiImportGPX(_App)
+        MyFrm.Modus = Assistents.DevEx.frmAssiImportGPX.eModus.KML
 
         If MyFrm.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
 
@@ -925,7 +925,7 @@ Public Class ctlOrteUndGebiete
         End With
 
         For i As Integer = 0 To Items.Count - 1
-            Ort = New clsOrt(_App)
+            Ort = New clsOrt(_App, "", False)
 
             With Ort
                 .Ortsbezeichnung = Items(i).Name
@@ -934,7 +934,7 @@ Public Class ctlOrteUndGebiete
                 .Hoehe = Items(i).Elevation
                 .GUID_Parent = GUID_Ort
                 .GUID_User = _App.User.GUID_User
-                .SetNewGeometry(Items(i).Geometry)
+                .SetNewGeometry(Items(i).Geometry, 4326)
                 .Store()
             End With
 
@@ -957,13 +957,13 @@ Public Class ctlOrteUndGebiete
         Dim Ort As clsOrt
         Dim Msg As String = ""
 
-        If Not _App.User.HasRights(eUserRights.Data, _App.User.GetGUID_User(GUID_Ort, clsUser.eTableType.Orte), Msg) Then
+        If Not _App.User.HasRights(eUserRights.eAddNewOrt, _App.User.GetGUID_User(GUID_Ort, clsUser.eTableType.Orte), Msg) Then
             MessageBox.Show(Msg, _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
 
-        Dim MyFrm As New frmAssiImportGPX(_App)
-        MyFrm.Modus = frmAssiImportGPX.eModus.GPXFile
+        Dim MyFrm As New Assistents.DevEx.frmAssiImportGPX(_App)
+        MyFrm.Modus = Assistents.DevEx.frmAssiImportGPX.eModus.GPX
 
         If MyFrm.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
 
@@ -983,7 +983,7 @@ Public Class ctlOrteUndGebiete
         End With
 
         For i As Integer = 0 To Items.Count - 1
-            Ort = New clsOrt(_App)
+            Ort = New clsOrt(_App, "", False)
 
             With Ort
                 .Ortsbezeichnung = Items(i).Name
@@ -991,7 +991,7 @@ Public Class ctlOrteUndGebiete
                 .Hoehe = Items(i).Elevation
                 .GUID_Parent = GUID_Ort
                 .GUID_User = _App.User.GUID_User
-                .SetNewGeometry(Items(i).Geometry)
+                .SetNewGeometry(Items(i).Geometry, 4326)
                 .Store()
             End With
 
@@ -1052,7 +1052,7 @@ Public Class ctlOrteUndGebiete
         ' A reference system is required because geometries and data-field coordinates are both
         ' projected from it. The check happens before the file is opened, so nothing needs closing
         ' on this exit.
-        If Assi.EPSG = clsCoordinateSystems.eKnownEPSGSystems.None Then
+        If Assi.EPSG = clsCoordinateSystems.eKnownEPSGSystems.Unbekannt Then
             _App.ShowMsgBox_Error("Es wurde kein Referenzsystem für die Daten angegeben.")
             Exit Sub
         End If
@@ -1204,7 +1204,7 @@ Public Class ctlOrteUndGebiete
             Else
                 If Nummer.Trim() <> "" Then
                     Select Case DBMS(_App.Database.DBMS)
-                        Case Enums.eDBMS.SSCE, Enums.eDBMS.SQLServer
+                        Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServerCompact, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                             If InString.Length > 0 Then InString.Append(" OR ")
                             InString.Append("UPPER(Nummer)='" & Nummer.Trim().ToUpper().Replace("'", "''") & "'")
                         Case Else
@@ -1215,7 +1215,7 @@ Public Class ctlOrteUndGebiete
 
                 If Synonyme.Trim() <> "" Then
                     Select Case DBMS(_App.Database.DBMS)
-                        Case Enums.eDBMS.SSCE, Enums.eDBMS.SQLServer
+                        Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServerCompact, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                             If InString.Length > 0 Then InString.Append(" OR ")
                             InString.Append("UPPER(Synonyme)='" & Synonyme.Trim().ToUpper().Replace("'", "''") & "'")
                         Case Else
@@ -1226,7 +1226,7 @@ Public Class ctlOrteUndGebiete
 
                 If ID_Ort_FFH_BfN.Trim() <> "" Then
                     Select Case DBMS(_App.Database.DBMS)
-                        Case Enums.eDBMS.SSCE, Enums.eDBMS.SQLServer
+                        Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServerCompact, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                             If InString.Length > 0 Then InString.Append(" OR ")
                             InString.Append("UPPER(ID_Ort_FFH_BfN)='" & ID_Ort_FFH_BfN.Trim().ToUpper().Replace("'", "''") & "'")
                         Case Else
@@ -1237,7 +1237,7 @@ Public Class ctlOrteUndGebiete
 
                 If Ortsbezeichnung.Trim() <> "" Then
                     Select Case DBMS(_App.Database.DBMS)
-                        Case Enums.eDBMS.SSCE, Enums.eDBMS.SQLServer
+                        Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServerCompact, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                             If InString.Length > 0 Then InString.Append(" OR ")
                             InString.Append("UPPER(Ortsbezeichnung)='" & Ortsbezeichnung.Trim().ToUpper().Replace("'", "''") & "'")
                         Case Else
@@ -1289,7 +1289,7 @@ Public Class ctlOrteUndGebiete
                         With Ort
                             ' Rights are checked once per place. Refused places are remembered,
                             ' skipped on later matches and counted in the summary.
-                            If Not .CanEdit() Then
+                            If Not .CanEdit("") Then
                                 Orte_NoRights.Add(GUID_Ort_Upd)
                                 Continue For
                             End If
@@ -1407,20 +1407,20 @@ Public Class ctlOrteUndGebiete
         Dim Result As Interfaces.clsEnums.eImportResult
         Dim Msg As String = ""
 
-        If Not _App.User.HasRights(eUserRights.Data, _App.User.GetGUID_User(GUID_Ort, clsUser.eTableType.Orte), Msg) Then
+        If Not _App.User.HasRights(eUserRights.eAddNewOrt, _App.User.GetGUID_User(GUID_Ort, clsUser.eTableType.Orte), Msg) Then
             MessageBox.Show(Msg, _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
 
         Assi = New frmAssiImportShape(_App)
-        If UseGeopackage Then Assi.Type = frmAssiImportShape.eImportAssiType.GeoPackage Else Assi.Type = frmAssiImportShape.eImportAssiType.ShapeFile
+        If UseGeopackage Then Assi.Type = frmAssiImportShape.eImportAssiType.Geopackage_Orte Else Assi.Type = frmAssiImportShape.eImportAssiType.Shape_Orte
 
         If Assi.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
         If Not File.Exists(Assi.ShapeFile) Then Exit Sub
 
         ' Assigning the WithEvents field wires its wait-bar events to this control and lets
         ' CancelClicked reach it.
-        _Import = New clsImport
+        _Import = New Interfaces.clsImport
 
         With _Import
             .Application = _App
@@ -1443,7 +1443,7 @@ Public Class ctlOrteUndGebiete
                 .Shape_EPSG = CInt(Assi.EPSG)
                 .FeatureSetName = Assi.FeatureSetName
             End With 'Properties_Import_Shape_Orte
-            .Type = eImportTypes.Orte_Shape
+            .Type = eImportTypes.Shape_Orte
 
             Result = .StartImport()
 
@@ -1464,7 +1464,7 @@ Public Class ctlOrteUndGebiete
         Dim Result As Interfaces.clsEnums.eImportResult
         Dim Msg As String = ""
 
-        If Not _App.User.HasRights(eUserRights.Data, _App.User.GetGUID_User(GUID_Ort, clsUser.eTableType.Orte), Msg) Then
+        If Not _App.User.HasRights(eUserRights.eAddNewOrt, _App.User.GetGUID_User(GUID_Ort, clsUser.eTableType.Orte), Msg) Then
             MessageBox.Show(Msg, _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
@@ -1494,7 +1494,7 @@ Public Class ctlOrteUndGebiete
 
         If Not File.Exists(FileName) Then Exit Sub
 
-        _Import = New clsImport
+        _Import = New Interfaces.clsImport
 
         With _Import
             .Application = _App
@@ -1503,11 +1503,11 @@ Public Class ctlOrteUndGebiete
             .FailOnError = True
             .ShowImportErrors = True
             .ShowImportStat = True
-            .Type = eImportTypes.Orte_Excel
+            .Type = eImportTypes.Excel_Orte
             .Properties_Import_Excel_Orte.GUID_Parent = GUID_Ort
             Result = .StartImport()
 
-            If Result = Interfaces.clsEnums.eImportResult.Failed Then
+            If Result = Interfaces.clsEnums.eImportResult.ImportError Then
                 MessageBox.Show("Beim Import der Shape-Datei ist ein Fehler aufgetreten.",
                                 _App.Version.AppTitle,
                                 MessageBoxButtons.OK,
@@ -1558,7 +1558,7 @@ Public Class ctlOrteUndGebiete
     ''' tree list currently shows.
     ''' </summary>
     Public Sub AddNewOrt()
-        If DisplayType <> eOrteDisplayType.Baum Then Exit Sub
+        If DisplayType <> eOrteDisplayType.Tree Then Exit Sub
         AddNewOrtIntern(Gebiete_Tree.ListView_LoadedGUID)
     End Sub
 
@@ -1663,10 +1663,10 @@ Public Class ctlOrteUndGebiete
             .Application = Application
             .Result_RasterValueLength = 5
             .AllowEdit = False
-            .ClearGeometries(clsMap.eGeometrieTypes.Objects)
-            .ClearGeometries(clsMap.eGeometrieTypes.Searches)
-            .ClearGeometries(clsMap.eGeometrieTypes.Fundpunkte)
-            .ClearGeometries(clsMap.eGeometrieTypes.Tracks)
+            .ClearGeometries(clsMap.eGeometrieTypes.Polygons)
+            .ClearGeometries(clsMap.eGeometrieTypes.Points)
+            .ClearGeometries(clsMap.eGeometrieTypes.Fundpunkt)
+            .ClearGeometries(clsMap.eGeometrieTypes.Lines)
 
             If Ort.xWGS84 <> 0 Or Ort.yWGS84 <> 0 Then
                 .SetFundpunkt(Ort.xWGS84, Ort.yWGS84, 4326)
@@ -1737,9 +1737,9 @@ Public Class ctlOrteUndGebiete
 
     Public Sub ShowContextMenu(ByVal X As Integer, ByVal Y As Integer)
         Select Case DisplayType
-            Case eOrteDisplayType.Liste
+            Case eOrteDisplayType.List
                 Gebiete_List.ShowContextMenu(X, Y)
-            Case eOrteDisplayType.Baum
+            Case eOrteDisplayType.Tree
         End Select
     End Sub
 
@@ -1747,7 +1747,7 @@ Public Class ctlOrteUndGebiete
     ''' Switching DisplayType also saves it and rebuilds the tree before the item is selected.
     ''' </summary>
     Private Sub Gebiete_List_ShowInTree(ByVal GUID_Ort As String) Handles Gebiete_List.ShowInTree
-        DisplayType = eOrteDisplayType.Baum
+        DisplayType = eOrteDisplayType.Tree
         Gebiete_Tree.SelectItem(GUID_Ort)
     End Sub
 
@@ -1757,53 +1757,54 @@ Public Class ctlOrteUndGebiete
     ''' otherwise it replaces the text.
     ''' </summary>
     Private Sub Gebiete_List_SQLStatement_Load() Handles Gebiete_List.SQLStatement_Load
-        Dim Fields As New Collection
-        Dim SQL As String
-        Dim FListSearchTXT As frmListSearchSQL
-        Dim ID_SQL As Integer
-        Dim UserSQL As clsUserSQL
-
-        Fields.Add("Bezeichnung")
-        Fields.Add("SQL-Statement")
-        Fields.Add("Bemerkung")
-        SQL = "SELECT ID_SQL,SQLName AS 'Bezeichnung',SQLStatement AS 'SQL-Statement',Description AS 'Bemerkung',ID_User AS 'ID_User' FROM tblUserSQL WHERE ID_TableType=3"
-        SQL = _App.NetObjects.Access.ReplaceFieldAlias(SQL, _App.NetObjects.Access.DBMS(_App.Database.OLEDBConnection))
-
-        FListSearchTXT = New frmListSearchSQL("", "")
-
-        With FListSearchTXT
-            .Application = _App
-            .IDUser = CInt(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_User", "tblUser", "GUID_User=" & FormatGUID(_App.User.GUID_User, _App.Database.OLEDBConnection), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction))
-
-            .IsShowAppendItem = True
-
-            Select Case _App.Database.DBMS
-                Case Enums.eDBMS.SSCE, Enums.eDBMS.SQLServer
-                    ' The 'Admin' login is looked up case-insensitively on SQL Server and SSCE,
-                    ' and by exact text elsewhere.
-                    .IDUserOffizell = CInt(_App.NetObjects.Access.ExecuteScalar(_App.Database.OLEDBConnection, "SELECT ID_User FROM tblUser WHERE UPPER(Login)=UPPER('Admin')", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction))
-                Case Else
-                    .IDUserOffizell = CInt(_App.NetObjects.Access.ExecuteScalar(_App.Database.OLEDBConnection, "SELECT ID_User FROM tblUser WHERE Login='Admin'", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction))
-            End Select
-
-            .Datatable = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, SQL, _App.Database.CommandTimeOut, , _App.Database.OLEDBTransaction).Tables(0)
-            .IndexColumn = "ID_SQL"
-            .HeaderTitle = "SQL-Statement laden"
-            .Text = Application.Version.AppTitle
-            .ShowIndexColumn = False
-            .VisibleColumns = Fields
-            .MultiSelect = False
-        End With 'FListSearchTXT
-
-        If FListSearchTXT.ShowDialog(_App.System.MainWindow) <> DialogResult.OK Then Exit Sub
-        ID_SQL = CInt(FListSearchTXT.SelectedValue)
-        UserSQL = New clsUserSQL(_App, ID_SQL)
-
-        If FListSearchTXT.AppendItem Then
-            Gebiete_List.SetFilterText(Gebiete_List.FilterText.TrimEnd() & " " & UserSQL.SQLStatement)
-        Else
-            Gebiete_List.SetFilterText(UserSQL.SQLStatement)
-        End If
+        ' set aside: frmListSearchSQL (saved-statement list with append option) exists in no part
+'        Dim Fields As New Collection
+'        Dim SQL As String
+'        Dim FListSearchTXT As frmListSearchSQL
+'        Dim ID_SQL As Integer
+'        Dim UserSQL As clsUserSQL
+'
+'        Fields.Add("Bezeichnung")
+'        Fields.Add("SQL-Statement")
+'        Fields.Add("Bemerkung")
+'        SQL = "SELECT ID_SQL,SQLName AS 'Bezeichnung',SQLStatement AS 'SQL-Statement',Description AS 'Bemerkung',ID_User AS 'ID_User' FROM tblUserSQL WHERE ID_TableType=3"
+'        SQL = _App.NetObjects.Access.ReplaceFieldAlias(SQL, _App.NetObjects.Access.DBMS(_App.Database.OLEDBConnection))
+'
+'        FListSearchTXT = New frmListSearchSQL("", "")
+'
+'        With FListSearchTXT
+'            .Application = _App
+'            .IDUser = CInt(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_User", "tblUser", "GUID_User=" & FormatGUID(_App.User.GUID_User, _App.Database.OLEDBConnection), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction))
+'
+'            .IsShowAppendItem = True
+'
+'            Select Case _App.Database.DBMS
+'                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServerCompact, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
+'                    ' The 'Admin' login is looked up case-insensitively on SQL Server and SSCE,
+'                    ' and by exact text elsewhere.
+'                    .IDUserOffizell = CInt(_App.NetObjects.Access.ExecuteScalar(_App.Database.OLEDBConnection, "SELECT ID_User FROM tblUser WHERE UPPER(Login)=UPPER('Admin')", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction))
+'                Case Else
+'                    .IDUserOffizell = CInt(_App.NetObjects.Access.ExecuteScalar(_App.Database.OLEDBConnection, "SELECT ID_User FROM tblUser WHERE Login='Admin'", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction))
+'            End Select
+'
+'            .Datatable = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, SQL, _App.Database.CommandTimeOut, , _App.Database.OLEDBTransaction).Tables(0)
+'            .IndexColumn = "ID_SQL"
+'            .HeaderTitle = "SQL-Statement laden"
+'            .Text = Application.Version.AppTitle
+'            .ShowIndexColumn = False
+'            .VisibleColumns = Fields
+'            .MultiSelect = False
+'        End With 'FListSearchTXT
+'
+'        If FListSearchTXT.ShowDialog(_App.System.MainWindow) <> DialogResult.OK Then Exit Sub
+'        ID_SQL = CInt(FListSearchTXT.SelectedValue)
+'        UserSQL = New clsUserSQL(_App, ID_SQL)
+'
+'        If FListSearchTXT.AppendItem Then
+'            Gebiete_List.SetFilterText(Gebiete_List.FilterText.TrimEnd() & " " & UserSQL.SQLStatement)
+'        Else
+'            Gebiete_List.SetFilterText(UserSQL.SQLStatement)
+'        End If
     End Sub
 
     Private Sub Gebiete_List_SQLStatement_Save(ByVal SQLStatement As String) Handles Gebiete_List.SQLStatement_Save
@@ -1818,7 +1819,7 @@ Public Class ctlOrteUndGebiete
                 ' The statement is stored with the current user's ID_User, looked up from
                 ' GUID_User.
                 UserSQL = New clsUserSQL(_App,
-                    Assi.Bezeichnung, Assi.SQLStatement, Assi.Bemerkung, CInt(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_User", "tblUser", "GUID_User=" & FormatGUID(_App.User.GUID_User, _App.Database.OLEDBConnection), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)), eUserSQLTableType.DatensaetzeObjekt)
+                    Assi.Bezeichnung, Assi.SQLStatement, Assi.Bemerkung, CInt(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_User", "tblUser", "GUID_User=" & FormatGUID(_App.User.GUID_User, _App.Database.OLEDBConnection), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)), eUserSQLTableType.tblOrte)
 
                 If UserSQL.Store() Then
                     MessageBox.Show("Das SQL-Statement wurde gespeichert.",
@@ -1842,7 +1843,7 @@ Public Class ctlOrteUndGebiete
     End Sub
 
     Public Sub ShowFilterAssistent()
-        Gebiete_List_SQLStatement_SyntaxClicked("", clsFilterFields.eFilterType.UserDef)
+        Gebiete_List_SQLStatement_SyntaxClicked("", clsFilterFields.eFilterType.Orte_Query_Builder)
     End Sub
 
     Public Sub SetFilter(ByVal sFilterText As String)
@@ -1855,7 +1856,8 @@ Public Class ctlOrteUndGebiete
     ''' </summary>
     Private Sub Gebiete_List_SQLStatement_SyntaxClicked(ByVal ShortText As String, ByVal Tag As Object) Handles Gebiete_List.SQLStatement_SyntaxClicked
         Dim EditQry As frmEditQuery
-        Dim EQry As frmQueryBuilder
+        ' set aside: frmQueryBuilder exists only as a DevEx form that is not in the build
+'        Dim EQry As frmQueryBuilder
         Dim SelectMap As clsMap
         Dim SpatialQuery As clsSpatialQuery_Orte
         Dim Filter As clsFilterField = Nothing
@@ -1865,7 +1867,8 @@ Public Class ctlOrteUndGebiete
         Dim Region As clsRegion = Nothing
         Dim GUIDs As String
         Dim GUIDList As List(Of String)
-        Dim EditData As New clsEditDataOrt
+        ' set aside: clsEditDataOrt (with frmEditDataOrt) is not in the build
+'        Dim EditData As New clsEditDataOrt
 
         Me.UseWaitCursor = True
         Me.Cursor = Cursors.WaitCursor
@@ -1882,35 +1885,36 @@ Public Class ctlOrteUndGebiete
         End If
 
         Select Case FilterType
-            Case clsFilterFields.eFilterType.UserDef
-                EQry = New frmQueryBuilder
-                With EQry
-                    .Application = _App
-                    .FilterEntity = eFilterEntity.Orte
-                    If .ShowDialog() = DialogResult.OK Then
-                        'Wenn Filtertext nur aus Leerzeichen besteht:
-                        If Gebiete_List.FilterText.ToLower().Replace("where", "").Trim() <> "" Then
-                            ' Yes replaces the existing expression. No appends the new one to it.
-                            ' A filter holding only the word WHERE counts as empty.
-                            If MessageBox.Show("Der benutzerdefinierte Filter enthält bereits einen SQL-Ausdruck." & vbNewLine & vbNewLine & "Möchten Sie den vorhandenen SQL-Ausdruck ersetzen?", _App.Version.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then Gebiete_List.SetFilterText(.ResultQuery) Else Gebiete_List.AddFilterText(.ResultQuery)
-                        Else
-                            Gebiete_List.SetFilterText(.ResultQuery)
-                        End If
-                    End If
-                End With 'EQry
+            Case clsFilterFields.eFilterType.Orte_Query_Builder
+                ' set aside: frmQueryBuilder exists only as a DevEx form that is not in the build
+'                EQry = New frmQueryBuilder
+'                With EQry
+'                    .Application = _App
+'                    .FilterEntity = eFilterEntity.OrteUndGebiete
+'                    If .ShowDialog() = DialogResult.OK Then
+'                        'Wenn Filtertext nur aus Leerzeichen besteht:
+'                        If Gebiete_List.FilterText.ToLower().Replace("where", "").Trim() <> "" Then
+'                            ' Yes replaces the existing expression. No appends the new one to it.
+'                            ' A filter holding only the word WHERE counts as empty.
+'                            If MessageBox.Show("Der benutzerdefinierte Filter enthält bereits einen SQL-Ausdruck." & vbNewLine & vbNewLine & "Möchten Sie den vorhandenen SQL-Ausdruck ersetzen?", _App.Version.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then Gebiete_List.SetFilterText(.ResultQuery) Else Gebiete_List.AddFilterText(.ResultQuery)
+'                        Else
+'                            Gebiete_List.SetFilterText(.ResultQuery)
+'                        End If
+'                    End If
+'                End With 'EQry
 
-            Case clsFilterFields.eFilterType.SpatialOTM_Layer_Polygon,
-                 clsFilterFields.eFilterType.SpatialOTM_Layer_RectNField
+            Case clsFilterFields.eFilterType.Orte_Spatial_Geometry,
+                 clsFilterFields.eFilterType.Orte_Spatial_Rect
                 SelectMap = New clsMap
                 SpatialQuery = New clsSpatialQuery_Orte(_App)
 
                 With SelectMap
                     .Application = Application
                     .Result_RasterValueLength = 5
-                    .MapControlModus = clsMap.eMapControlModus.User
-                    .AllowUserDrawPolygons = (FilterType = clsFilterFields.eFilterType.SpatialOTM_Layer_Polygon)
-                    .AllowUserDrawRects = (FilterType = clsFilterFields.eFilterType.SpatialOTM_Layer_RectNField)
-                    .AllowUserDrawOnlyOne = (FilterType = clsFilterFields.eFilterType.SpatialOTM_Layer_RectNField)
+                    .MapControlModus = clsMap.eMapControlModus.Digitalisierung
+                    .AllowUserDrawPolygons = (FilterType = clsFilterFields.eFilterType.Orte_Spatial_Geometry)
+                    .AllowUserDrawRects = (FilterType = clsFilterFields.eFilterType.Orte_Spatial_Rect)
+                    .AllowUserDrawOnlyOne = (FilterType = clsFilterFields.eFilterType.Orte_Spatial_Rect)
                     If Not .ShowDialog() Then Exit Sub
                     If SelectMap.UserGeometries.Count = 0 Then Exit Sub
 
@@ -1926,7 +1930,7 @@ Public Class ctlOrteUndGebiete
 
                 If SpatialQuery.Filter_All Then Gebiete_List.AddFilterText("tblFilterOrte.Flag_Filter=1")
 
-            Case clsFilterFields.eFilterType.Regionen
+            Case clsFilterFields.eFilterType.Orte_Regionen
                 With SearchRegionen
                     If .ShowDialog() = DialogResult.OK Then GUID_Region = .Selected_GUID_Region
                 End With
@@ -1941,15 +1945,16 @@ Public Class ctlOrteUndGebiete
                 SpatialQuery = New clsSpatialQuery_Orte(_App)
                 SpatialQuery.ClearFilterTable()
 
-                With EditData
-                    .Application = _App
-                    .GUIDs_Ort = GUIDList
-                    .EditMode = eEditDataModeOrte.CheckToFilter
-                    If .EditData Then Gebiete_List.AddFilterText("tblFilterOrte.Flag_Filter=1")
-                End With 'EditData
+                ' set aside: clsEditDataOrt (with frmEditDataOrt) is not in the build
+'                With EditData
+'                    .Application = _App
+'                    .GUIDs_Ort = GUIDList
+'                    .EditMode = eEditDataModeOrte.FilterOn
+'                    If .EditData Then Gebiete_List.AddFilterText("tblFilterOrte.Flag_Filter=1")
+'                End With 'EditData
 
             Case Else
-                EditQry = New frmEditQuery(_App, eFilterEntity.Orte)
+                EditQry = New frmEditQuery(_App, eFilterEntity.OrteUndGebiete)
                 EditQry.InitForm(FilterType, Nothing, Caption)
 
                 If EditQry.ShowDialog() = DialogResult.OK Then
@@ -1988,113 +1993,115 @@ Public Class ctlOrteUndGebiete
     Private Sub Gebiete_Tree_ExportGeoPackage(ByVal GUIDs_Ort As List(Of String),
                                         ByVal ShapeFieldList As clsShapeFieldList) Handles Gebiete_Tree.ExportGeoPackage,
                                                                                            Gebiete_List.ExportGeoPackage
-        Dim Msg As String = ""
-        Dim Result As Boolean = False
-        Dim Assi As New frmAssiExportShape(_App)
-
-        Me.UseWaitCursor = True
-        Me.Cursor = Cursors.WaitCursor
-        System.Windows.Forms.Application.DoEvents()
-
-        With Assi
-            .Type = frmAssiExportShape.eExportAssiType.GeoPackage
-            .ShapeFieldList = ShapeFieldList
-            If .ShowDialog() <> DialogResult.OK Then
-                Me.UseWaitCursor = False
-                Me.Cursor = Cursors.Default
-                System.Windows.Forms.Application.DoEvents()
-                Exit Sub
-            End If
-        End With 'Assi
-
-        ' The exporter is kept in a WithEvents field so that cancel and wait-bar events reach it.
-        If _Export Is Nothing Then
-            _Export = New clsExport
-        End If
-
-        With _Export
-            .ShowProgress = True
-            .Type = eExportTypes.Orte_Geopackage
-            .Properties_Export_Shape_Orte.IsUseVerwendung = False
-            .Properties_Export_Shape_Orte.ShapeFieldList = Assi.ShapeFieldList
-            .Properties_Export_Shape_Orte.Geopackage_LayerName = Assi.Layername
-            .Application = _App
-            For Each MyPlace As String In GUIDs_Ort
-                .AddPlace(MyPlace)
-            Next
-            .EPSG = CInt(Assi.EPSG)
-            .FileName = Assi.ShapeFile
-            Result = .StartExport(Msg)
-            If Not Msg = "" Then
-                MessageBox.Show("Beim Export der Daten ist ein Fehler aufgetreten." & vbNewLine & vbNewLine & Msg,
-                                "MultiBaseCS",
-                                MessageBoxButtons.OK,
-                                MessageBoxIcon.Exclamation)
-            End If
-        End With '_Export
-
-        Me.UseWaitCursor = False
-        Me.Cursor = Cursors.Default
-        System.Windows.Forms.Application.DoEvents()
+        ' set aside: body needs 001 frmAssiExportShape, which is not in the build
+'        Dim Msg As String = ""
+'        Dim Result As Boolean = False
+'        Dim Assi As New frmAssiExportShape(_App)
+'
+'        Me.UseWaitCursor = True
+'        Me.Cursor = Cursors.WaitCursor
+'        System.Windows.Forms.Application.DoEvents()
+'
+'        With Assi
+'            .Type = frmAssiExportShape.eExportAssiType.GeoPackage
+'            .ShapeFieldList = ShapeFieldList
+'            If .ShowDialog() <> DialogResult.OK Then
+'                Me.UseWaitCursor = False
+'                Me.Cursor = Cursors.Default
+'                System.Windows.Forms.Application.DoEvents()
+'                Exit Sub
+'            End If
+'        End With 'Assi
+'
+'        ' The exporter is kept in a WithEvents field so that cancel and wait-bar events reach it.
+'        If _Export Is Nothing Then
+'            _Export = New Interfaces.clsExport
+'        End If
+'
+'        With _Export
+'            .ShowProgress = True
+'            .Type = eExportTypes.Orte_Geopackage
+'            .Properties_Export_Shape_Orte.IsUseVerwendung = False
+'            .Properties_Export_Shape_Orte.ShapeFieldList = Assi.ShapeFieldList
+'            .Properties_Export_Shape_Orte.Geopackage_LayerName = Assi.Layername
+'            .Application = _App
+'            For Each MyPlace As String In GUIDs_Ort
+'                .AddPlace(MyPlace)
+'            Next
+'            .EPSG = CInt(Assi.EPSG)
+'            .FileName = Assi.ShapeFile
+'            Result = .StartExport(Msg)
+'            If Not Msg = "" Then
+'                MessageBox.Show("Beim Export der Daten ist ein Fehler aufgetreten." & vbNewLine & vbNewLine & Msg,
+'                                "MultiBaseCS",
+'                                MessageBoxButtons.OK,
+'                                MessageBoxIcon.Exclamation)
+'            End If
+'        End With '_Export
+'
+'        Me.UseWaitCursor = False
+'        Me.Cursor = Cursors.Default
+'        System.Windows.Forms.Application.DoEvents()
     End Sub
 
     Private Sub Gebiete_Tree_ExportShapeFile(ByVal GUIDs_Ort As List(Of String),
                                              ByVal ShapeFieldList As clsShapeFieldList) Handles Gebiete_Tree.ExportShapeFile,
                                                                                                 Gebiete_List.ExportShapeFile
-        Dim Msg As String = ""
-        Dim Result As Boolean = False
-        Dim Assi As New frmAssiExportShape(_App)
-
-        Me.UseWaitCursor = True
-        Me.Cursor = Cursors.WaitCursor
-        System.Windows.Forms.Application.DoEvents()
-
-        With Assi
-            .Type = frmAssiExportShape.eExportAssiType.ShapeFile
-            .ShapeFieldList = ShapeFieldList
-            If .ShowDialog() <> DialogResult.OK Then
-                Me.UseWaitCursor = False
-                Me.Cursor = Cursors.Default
-                System.Windows.Forms.Application.DoEvents()
-                Exit Sub
-            End If
-        End With 'Assi
-
-        If _Export Is Nothing Then
-            _Export = New clsExport
-        End If
-
-        With _Export
-            .ShowProgress = True
-            .Type = eExportTypes.Orte_Shape
-            .Properties_Export_Shape_Orte.IsUseVerwendung = False
-            .Properties_Export_Shape_Orte.ShapeFieldList = Assi.ShapeFieldList
-            .Application = _App
-            For Each MyPlace As String In GUIDs_Ort
-                .AddPlace(MyPlace)
-            Next
-            .EPSG = CInt(Assi.EPSG)
-            .FileName = Assi.ShapeFile
-            Result = .StartExport(Msg)
-            If Not Msg = "" Then
-                MessageBox.Show("Beim Export der Daten ist ein Fehler aufgetreten." & vbNewLine & vbNewLine & Msg,
-                                "MultiBaseCS",
-                                MessageBoxButtons.OK,
-                                MessageBoxIcon.Exclamation)
-            End If
-        End With '_Export
-
-        Me.UseWaitCursor = False
-        Me.Cursor = Cursors.Default
-        System.Windows.Forms.Application.DoEvents()
+        ' set aside: body needs 001 frmAssiExportShape, which is not in the build
+'        Dim Msg As String = ""
+'        Dim Result As Boolean = False
+'        Dim Assi As New frmAssiExportShape(_App)
+'
+'        Me.UseWaitCursor = True
+'        Me.Cursor = Cursors.WaitCursor
+'        System.Windows.Forms.Application.DoEvents()
+'
+'        With Assi
+'            .Type = frmAssiExportShape.eExportAssiType.ShapeFile
+'            .ShapeFieldList = ShapeFieldList
+'            If .ShowDialog() <> DialogResult.OK Then
+'                Me.UseWaitCursor = False
+'                Me.Cursor = Cursors.Default
+'                System.Windows.Forms.Application.DoEvents()
+'                Exit Sub
+'            End If
+'        End With 'Assi
+'
+'        If _Export Is Nothing Then
+'            _Export = New Interfaces.clsExport
+'        End If
+'
+'        With _Export
+'            .ShowProgress = True
+'            .Type = eExportTypes.Orte_Shape
+'            .Properties_Export_Shape_Orte.IsUseVerwendung = False
+'            .Properties_Export_Shape_Orte.ShapeFieldList = Assi.ShapeFieldList
+'            .Application = _App
+'            For Each MyPlace As String In GUIDs_Ort
+'                .AddPlace(MyPlace)
+'            Next
+'            .EPSG = CInt(Assi.EPSG)
+'            .FileName = Assi.ShapeFile
+'            Result = .StartExport(Msg)
+'            If Not Msg = "" Then
+'                MessageBox.Show("Beim Export der Daten ist ein Fehler aufgetreten." & vbNewLine & vbNewLine & Msg,
+'                                "MultiBaseCS",
+'                                MessageBoxButtons.OK,
+'                                MessageBoxIcon.Exclamation)
+'            End If
+'        End With '_Export
+'
+'        Me.UseWaitCursor = False
+'        Me.Cursor = Cursors.Default
+'        System.Windows.Forms.Application.DoEvents()
     End Sub
 
     ''' <summary>
     ''' Both running jobs are told to cancel if both exist.
     ''' </summary>
     Private Sub _Progress_CancelClicked() Handles _Progress.CancelClicked
-        If Not _Import Is Nothing Then _Import.WorkState = Interfaces.clsEnums.eImportState.Canceling
-        If Not _Export Is Nothing Then _Export.WorkState = Interfaces.clsEnums.eExportState.Canceling
+        If Not _Import Is Nothing Then _Import.WorkState = Interfaces.clsEnums.eImportState.CancelQuestioned
+        If Not _Export Is Nothing Then _Export.WorkState = Interfaces.clsEnums.eExportState.CancelQuestioned
     End Sub
 
     Private Sub Gebiete_List_SelectionChanged() Handles Gebiete_List.SelectionChanged
@@ -2113,7 +2120,7 @@ Public Class ctlOrteUndGebiete
         Dim Geometry_Parent As Geometry = Nothing
 
         With Ort
-            If Not .CanEdit() Then Exit Sub
+            If Not .CanEdit("") Then Exit Sub
         End With
 
         If _Map Is Nothing Then _Map = New clsMap
@@ -2121,13 +2128,13 @@ Public Class ctlOrteUndGebiete
         With _Map
             .Application = Application
             .Result_RasterValueLength = 5
-            .MapControlModus = clsMap.eMapControlModus.User
+            .MapControlModus = clsMap.eMapControlModus.Digitalisierung
             .AllowUserDrawPolygons = True
             .AllowUserDrawLines = True
             .AllowUserDrawPoints = True
             .AllowUserDrawOnlyOne = True
 
-            .ClearGeometries(clsMap.eGeometrieTypes.UserDefined)
+            .ClearGeometries(clsMap.eGeometrieTypes.UserGeometries)
 
             If Not GUID_Empty(Ort.GUID_Parent) Then
                 Geometry_Parent = _App.NetObjects.Functions.GetGeometryFromGUID_Ort(_App.Database, Ort.GUID_Parent)
@@ -2144,7 +2151,7 @@ Public Class ctlOrteUndGebiete
                     Me.Cursor = Cursors.WaitCursor
                     Geometry = _Map.UserGeometries(0)
                     Ort = New clsOrt(_App, GUID_Ort)
-                    Ort.SetNewGeometry(Geometry)
+                    Ort.SetNewGeometry(Geometry, 4326)
 
                     If Ort.Store() Then
                         Gebiete_Tree.UpdateItem(GUID_Ort)
@@ -2176,7 +2183,7 @@ Public Class ctlOrteUndGebiete
 
         ' Es muss das Recht Ortsdaten bearbeiten vorliegen:
         With _App.User
-            If Not .HasRights(eUserRights.OrtsdatenBearbeiten) Then Exit Sub
+            If Not .HasRights(eUserRights.eEditOrt) Then Exit Sub
         End With 'User
 
         Me.UseWaitCursor = True
@@ -2215,7 +2222,7 @@ Public Class ctlOrteUndGebiete
         _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, Query.ToString(), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
 
         ' The list refreshes all given rows in one call. The tree is refreshed item by item.
-        If DisplayType = eOrteDisplayType.Liste Then
+        If DisplayType = eOrteDisplayType.List Then
             Gebiete_List.UpdateItem("", GUIDs_Ort)
         Else
             For Each GUID_Ort In GUIDs_Ort
@@ -2252,7 +2259,7 @@ Public Class ctlOrteUndGebiete
             If _EditLockStatus Is Nothing Then
                 _EditLockStatus = New frmEditLockStatus
                 _EditLockStatus.Application = _App
-                _EditLockStatus.ID_Entity = eLockEntity.Ortsdaten
+                _EditLockStatus.ID_Entity = eLockEntity.OrteUndGebiete
             End If
 
             _EditLockStatus.GUIDs_Clear()
@@ -2270,15 +2277,15 @@ Public Class ctlOrteUndGebiete
                 Exit Sub
             End If
         Else
-            _App.NetObjects.LockItems.Clear_GUID_Items(eLockEntity.Ortsdaten)
+            _App.NetObjects.LockItems.Clear_GUID_Items(eLockEntity.OrteUndGebiete)
             For Each GUID_Ort In GUIDs_Ort
-                _App.NetObjects.LockItems.Add_GUID_Item(eLockEntity.Ortsdaten, GUID_Ort)
+                _App.NetObjects.LockItems.Add_GUID_Item(eLockEntity.OrteUndGebiete, GUID_Ort)
             Next
-            _App.NetObjects.LockItems.Items_Delete_Lock(eLockEntity.Ortsdaten)
-            _App.NetObjects.LockItems.Clear_GUID_Items(eLockEntity.Ortsdaten)
+            _App.NetObjects.LockItems.Items_Delete_Lock(eLockEntity.OrteUndGebiete)
+            _App.NetObjects.LockItems.Clear_GUID_Items(eLockEntity.OrteUndGebiete)
         End If
 
-        If DisplayType = eOrteDisplayType.Liste Then
+        If DisplayType = eOrteDisplayType.List Then
             Gebiete_List.UpdateItem("", GUIDs_Ort)
         Else
             For Each GUID_Ort In GUIDs_Ort
@@ -2300,7 +2307,7 @@ Public Class ctlOrteUndGebiete
     ''' </summary>
     Private Sub _EditOrt_LockStatusChanged(ByVal Ort As clsOrt) Handles _EditOrt.LockStatusChanged,
                                                                          _EditOrt.OffiziellStatusChanged
-        If DisplayType = eOrteDisplayType.Liste Then
+        If DisplayType = eOrteDisplayType.List Then
             Gebiete_List.UpdateItem(Ort.GUID_Ort)
         Else
             Gebiete_Tree.UpdateItem(Ort.GUID_Ort)
@@ -2368,11 +2375,11 @@ Public Class ctlOrteUndGebiete
     ''' </summary>
     Private Sub Gebiete_List_ExportFiles(ByVal GUIDs_Ort As List(Of String)) Handles Gebiete_List.ExportFiles,
                                                                                    Gebiete_Tree.ExportFiles
-        If _Export Is Nothing Then _Export = New clsExport
+        If _Export Is Nothing Then _Export = New Interfaces.clsExport
         With _Export
             .ShowProgress = True
-            .Type = eExportTypes.Orte_MBFiles
-            .Properties_Export_MBFiles.ExportType = clsExport_MBFiles_Properties.eExportType.Files
+            .Type = eExportTypes.MBFiles
+            .Properties_Export_MBFiles.ExportType = clsExport_MBFiles_Properties.eExportType.OrteUndGebiete
             .Application = _App
             .ClearPlaces()
             For Each GUID_Ort As String In GUIDs_Ort
@@ -2545,14 +2552,14 @@ Public Class ctlOrteUndGebiete
     End Sub
 
     Private Sub Gebiete_List_ShowInGmapMap(ByVal ItemsKey As String,
-                                           ByVal LayerKey As String) Handles Gebiete_List.ShowInGmapMap
+                                           ByVal LayerKey As String) Handles Gebiete_Tree.ShowInGmapMap
         RaiseEvent ShowInGMapMap(ItemsKey, LayerKey)
     End Sub
 
     ''' <summary>
-    ''' Tree requests always use the fixed layer key "Orte und Gebiete".
+    ''' List requests always use the fixed layer key "Orte und Gebiete".
     ''' </summary>
-    Private Sub Gebiete_List_ShowInGmapMap(ByVal ItemsKey As String) Handles Gebiete_Tree.ShowInGmapMap
+    Private Sub Gebiete_List_ShowInGmapMap(ByVal ItemsKey As String) Handles Gebiete_List.ShowInGmapMap
         RaiseEvent ShowInGMapMap(ItemsKey, "Orte und Gebiete")
     End Sub
 
@@ -2584,28 +2591,29 @@ Public Class ctlOrteUndGebiete
                                        ByVal DisableFieldSelection As Boolean) Handles Gebiete_List.EditItems,
                                                                                        Gebiete_Tree.EditItems
 
-        Dim EditData As New clsEditDataOrt
-
-        With EditData
-            .Application = _App
-            .GUIDs_Ort = GUIDs_Ort
-            .EditMode = EditMode
-            .NewValue = NewValue
-
-            .Init_EditDataField = InitDataField
-            .EditDataFieldLocked = DisableFieldSelection
-
-            .EditData()
-
-            If .HasSaved Then
-                Select Case DisplayType
-                    Case eOrteDisplayType.Liste
-                        RefreshList()
-                    Case eOrteDisplayType.Baum
-                        Gebiete_Tree.UpdateList()
-                End Select
-            End If
-        End With 'EditData
+        ' set aside: clsEditDataOrt (with frmEditDataOrt) is not in the build
+'        Dim EditData As New clsEditDataOrt
+'
+'        With EditData
+'            .Application = _App
+'            .GUIDs_Ort = GUIDs_Ort
+'            .EditMode = EditMode
+'            .NewValue = NewValue
+'
+'            .Init_EditDataField = InitDataField
+'            .EditDataFieldLocked = DisableFieldSelection
+'
+'            .EditData()
+'
+'            If .HasSaved Then
+'                Select Case DisplayType
+'                    Case eOrteDisplayType.List
+'                        RefreshList()
+'                    Case eOrteDisplayType.Tree
+'                        Gebiete_Tree.UpdateList()
+'                End Select
+'            End If
+'        End With 'EditData
     End Sub
 
     Private Sub SplitterMain_SplitterMoved(sender As Object, e As SplitterEventArgs) Handles SplitterMain.SplitterMoved
@@ -2647,13 +2655,13 @@ Public Class ctlOrteUndGebiete
 
             Select Case Modus
 
-                Case eSearchSpatialOrte.SearchNearOrte
+                Case eSearchSpatialOrte.Near
                     Application.ShowMsgBox_Info("Es wurden keine räumlich nahen Orte gefunden.")
-                Case eSearchSpatialOrte.SearchSpatialIdenticalOrte
+                Case eSearchSpatialOrte.Identical
                     Application.ShowMsgBox_Info("Es wurden keine räumlich identischen Orte gefunden.")
-                Case eSearchSpatialOrte.SearchContainsOrte
+                Case eSearchSpatialOrte.Contains
                     Application.ShowMsgBox_Info("Es wurden keine enthaltenen Orte gefunden.")
-                Case eSearchSpatialOrte.SearchIntersectsOrte
+                Case eSearchSpatialOrte.Intersects
                     Application.ShowMsgBox_Info("Es wurden keine geschnittenen Orte gefunden.")
             End Select
 
@@ -2680,7 +2688,7 @@ Public Class ctlOrteUndGebiete
     ''' </summary>
     Public Function ArchiveOrt(ByVal GUID_Ort As String) As Boolean
         Dim Msg As String = ""
-        Dim Assi As frmAssiArchiveOrt
+        Dim Assi As Assistents.DevEx.frmAssiArchiveOrt
         Dim ParentOrt As clsOrt = New clsOrt(_App, GUID_Ort)
 
         If Not ParentOrt.CanEdit(Msg) Then
@@ -2688,7 +2696,7 @@ Public Class ctlOrteUndGebiete
             Return False
         End If
 
-        Assi = New frmAssiArchiveOrt(_App)
+        Assi = New Assistents.DevEx.frmAssiArchiveOrt(_App)
         Assi.Ortsbezeichnung = ParentOrt.Ortsbezeichnung
         ' The dialog offers child options only when the place has children.
         If ParentOrt.Childs > 0 Then
@@ -2699,13 +2707,14 @@ Public Class ctlOrteUndGebiete
 
         If Not Assi.ShowDialog() = DialogResult.OK Then Return False
 
-        _App.NetObjects.Functions.ArchiveOrt(ParentOrt,
-                                        Assi.Ortsbezeichnung,
-                                        "",
-                                        Assi.IsMoveObjectsToArchive,
-                                        Assi.IsArchiveChilds,
-                                        Assi.DatumArchivierungAb,
-                                        Assi.GrundArchivierung)
+        ' set aside: clsFunctions.ArchiveOrt has no implementation in any part
+'        _App.NetObjects.Functions.ArchiveOrt(ParentOrt,
+'                                        Assi.Ortsbezeichnung,
+'                                        "",
+'                                        Assi.IsMoveObjectsToArchive,
+'                                        Assi.IsArchiveChilds,
+'                                        Assi.DatumArchivierungAb,
+'                                        Assi.GrundArchivierung)
 
         Gebiete_Tree.UpdateItem(ParentOrt.GUID_Parent)
         Gebiete_Tree.UpdateList()
@@ -2721,13 +2730,14 @@ Public Class ctlOrteUndGebiete
     End Sub
 
     Private Sub Gebiete_Tree_ExportWorkMapsFFH(ByVal GUIDs_Ort As List(Of String)) Handles Gebiete_Tree.ExportWorkMapsFFH
-        Dim Formular As frmCreateFFHMonitoringMap
-
-        Formular = New frmCreateFFHMonitoringMap(_App)
-        For Each GUID_Ort As String In GUIDs_Ort
-            Formular.GUID_Ort_Add(GUID_Ort)
-        Next
-        Formular.ShowDialog()
+        ' set aside: frmCreateFFHMonitoringMap is not in the build
+'        Dim Formular As frmCreateFFHMonitoringMap
+'
+'        Formular = New frmCreateFFHMonitoringMap(_App)
+'        For Each GUID_Ort As String In GUIDs_Ort
+'            Formular.GUID_Ort_Add(GUID_Ort)
+'        Next
+'        Formular.ShowDialog()
     End Sub
 
     Private Sub Gebiete_Tree_RefreshButtons() Handles Gebiete_Tree.RefreshButtons

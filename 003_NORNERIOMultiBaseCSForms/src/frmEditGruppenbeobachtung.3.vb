@@ -30,7 +30,7 @@ Partial Class frmEditGruppenbeobachtung
         End Get
     End Property
 
-    Public Property GUID_Daten As String
+    Public Property GUID_Daten As String = ""
 
     Public Property New_ID_Gruppe As Integer
 

@@ -10,11 +10,15 @@ Partial Public Class frmMain
     ''' <summary>Module selection commands of the modules whose page is in the build (the navigator hides some, e.g. Explorer).</summary>
     Private ReadOnly _ModuleMenu As New Dictionary(Of eMenuConstants, ShortcutBar.eModule) From {
         {eMenuConstants.cMenu_Modulauswahl_Explorer, ShortcutBar.eModule.Explorer},
+        {eMenuConstants.cMenu_Modulauswahl_Importe, ShortcutBar.eModule.Importe},
+        {eMenuConstants.cMenu_Modulauswahl_KorrekturElemente, ShortcutBar.eModule.KorrekturElemente},
         {eMenuConstants.cMenu_Modulauswahl_Eingabe, ShortcutBar.eModule.Eingabe},
         {eMenuConstants.cMenu_Modulauswahl_Etikettendruck, ShortcutBar.eModule.Etiketten},
         {eMenuConstants.cMenu_Modulauswahl_FileManager, ShortcutBar.eModule.FileManager},
+        {eMenuConstants.cMenu_Modulauswahl_OrteGebiete, ShortcutBar.eModule.Orte},
         {eMenuConstants.cMenu_Modulauswahl_Regionen, ShortcutBar.eModule.Regionen},
         {eMenuConstants.cMenu_Modulauswahl_Karte, ShortcutBar.eModule.Karte},
+        {eMenuConstants.cMenu_Modulauswahl_Liste, ShortcutBar.eModule.Liste},
         {eMenuConstants.cMenu_Modulauswahl_Stammdaten, ShortcutBar.eModule.Stammdaten},
         {eMenuConstants.cMenu_Modulauswahl_WebTileKarte, ShortcutBar.eModule.WebTileKarte}}
 
@@ -54,7 +58,7 @@ Partial Public Class frmMain
         Dim NewPage As Control = Nothing
         If Not _Pages.TryGetValue(Modul, NewPage) Then
             NewPage = CreatePage(Modul)
-            If NewPage IsNot Nothing Then _Pages.Add(Modul, NewPage)
+            If NewPage IsNot Nothing Then _Pages.Add(Modul, NewPage) : WirePage(NewPage)
         End If
         ShowPage(NewPage)
     End Sub
@@ -74,6 +78,10 @@ Partial Public Class frmMain
                 Dim Files As New FileManager With {.Application = _App}
                 Files.RefreshData(True)
                 Return Files
+            Case ShortcutBar.eModule.Orte
+                Return New ctlOrteUndGebiete With {.Application = _App}
+            Case ShortcutBar.eModule.Liste
+                Return New ctlListe With {.Application = _App}
             Case ShortcutBar.eModule.Karte
                 Return New GMapMap With {.Application = _App}
             Case ShortcutBar.eModule.WebTileKarte
@@ -82,6 +90,14 @@ Partial Public Class frmMain
                 Dim MasterData As New ctlMasterData With {.Application = _App}
                 MasterData.SetType(eMasterData.AlleArten)
                 Return MasterData
+            Case ShortcutBar.eModule.Importe
+                Dim Importe As New UserControls.DevEx.Importe_List With {.Application = _App}
+                Importe.RefreshData()
+                Return Importe
+            Case ShortcutBar.eModule.KorrekturElemente
+                Dim Korrektur As New UserControls.DevEx.KorrekturElemente_List With {.Application = _App}
+                Korrektur.FillGrid()
+                Return Korrektur
             Case ShortcutBar.eModule.Regionen
                 Dim Regionen As New ctlRegionen With {.Application = _App}
                 Regionen.Init()

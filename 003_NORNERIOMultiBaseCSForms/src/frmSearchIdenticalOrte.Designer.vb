@@ -88,7 +88,7 @@ Partial Class frmSearchIdenticalOrte
         Me.GridGroupingControl.ColumnMinWidth = 100
         Me.GridGroupingControl.Dock = System.Windows.Forms.DockStyle.Fill
         Me.GridGroupingControl.ExcludeColumns = CType(resources.GetObject("GridGroupingControl.ExcludeColumns"), System.Collections.Generic.List(Of String))
-        Me.GridGroupingControl.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.Show_Top
+        Me.GridGroupingControl.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.Simple
         Me.GridGroupingControl.InternContextmenuOnHeaders_Enabled = False
         Me.GridGroupingControl.InternContextmenuOnHeaders_ShowColumnSchema = False
         Me.GridGroupingControl.InternContextmenuOnHeaders_ShowColumnSelector = False
@@ -108,8 +108,8 @@ Partial Class frmSearchIdenticalOrte
         Me.GridGroupingControl.IsUseGridLines = False
         Me.GridGroupingControl.IsUseInternColumnRemove = False
         Me.GridGroupingControl.IsUseInternColumnSelection = False
-        Me.GridGroupingControl.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.Normal
-        Me.GridGroupingControl.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.Normal
+        Me.GridGroupingControl.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.[Default]
+        Me.GridGroupingControl.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.[Default]
         Me.GridGroupingControl.Location = New System.Drawing.Point(0, 31)
         Me.GridGroupingControl.MaxRowsFilterBar = 50000
         Me.GridGroupingControl.MultiSelect = True
@@ -117,7 +117,8 @@ Partial Class frmSearchIdenticalOrte
         Me.GridGroupingControl.RegistryName = ""
         Me.GridGroupingControl.RegistryType = ""
         Me.GridGroupingControl.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(221, Byte), Integer), CType(CType(252, Byte), Integer))
-        Me.GridGroupingControl.ShowCurrentCellBorderBehavior = Syncfusion.Windows.Forms.Grid.GridShowCurrentCellBorder.GridStyle
+        ' set aside: GridShowCurrentCellBorder has no member GridStyle in Syncfusion
+        'Me.GridGroupingControl.ShowCurrentCellBorderBehavior = Syncfusion.Windows.Forms.Grid.GridShowCurrentCellBorder.GridStyle
         Me.GridGroupingControl.Size = New System.Drawing.Size(1013, 545)
         Me.GridGroupingControl.StandardColumns = CType(resources.GetObject("GridGroupingControl.StandardColumns"), System.Collections.Generic.List(Of String))
         Me.GridGroupingControl.TabIndex = 6

@@ -224,16 +224,16 @@ Public Class frmSearchIdenticalOrte
 
         Select Case Modus
 
-            Case eSearchSpatialOrte.identicalOrte
+            Case eSearchSpatialOrte.Identical
                 Return SearchOrte_Identical()
 
-            Case eSearchSpatialOrte.nearOrte
+            Case eSearchSpatialOrte.Near
                 Return SearchOrte_Near()
 
-            Case eSearchSpatialOrte.containsOrte
+            Case eSearchSpatialOrte.Contains
                 Return SearchOrte_Contains()
 
-            Case eSearchSpatialOrte.intersectsOrte
+            Case eSearchSpatialOrte.Intersects
                 Return SearchOrte_Intersects()
 
             Case Else
@@ -364,7 +364,7 @@ Public Class frmSearchIdenticalOrte
         ' False means nothing was found and the grid stays unfilled.
         If oSpatialResult.Count = 0 Then Return False
 
-        SetResult(oSpatialResult, eSearchSpatialOrte.intersectsOrte)
+        SetResult(oSpatialResult, eSearchSpatialOrte.Intersects)
 
         Return True
 
@@ -415,7 +415,7 @@ Public Class frmSearchIdenticalOrte
             With oSpatialQuery
                 .ClearGeometrys()
                 .AddGeometry(oQuellOrt.Geometry, 4326, 0)
-                .SearchModeFilterAll = clsSpatialQuery_Orte.eSearchMode.Contains
+                .SearchModeFilterAll = clsSpatialQuery_Orte.eSearchMode.ContainsComplete
                 .InsertToFilterTable = False
                 .WhereClause = "tblGeometrie.Flag_Deleted=0 AND tblGeometrie.GUID_Ort <> " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Ort, Application.Database.OLEDBConnection, ",", True)
                 .IsShowProgress = False
@@ -473,7 +473,7 @@ Public Class frmSearchIdenticalOrte
 
         If oSpatialResult.Count = 0 Then Return False
 
-        SetResult(oSpatialResult, eSearchSpatialOrte.containsOrte)
+        SetResult(oSpatialResult, eSearchSpatialOrte.Contains)
 
         Return True
 
@@ -526,7 +526,7 @@ Public Class frmSearchIdenticalOrte
             With oSpatialQuery
                 .ClearGeometrys()
                 .AddGeometry(oQuellOrt.Geometry, 4326, 1)
-                .SearchModeFilterAll = clsSpatialQuery_Orte.eSearchMode.Equals2D
+                .SearchModeFilterAll = clsSpatialQuery_Orte.eSearchMode.ContainsComplete
                 .InsertToFilterTable = False
                 .WhereClause = "tblGeometrie.Flag_Deleted=0 AND tblGeometrie.GUID_Ort <> " & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(GUID_Ort, Application.Database.OLEDBConnection, ",", True)
                 .IsShowProgress = False
@@ -555,7 +555,7 @@ Public Class frmSearchIdenticalOrte
 
                 If oIdentiserOrt.Geometry Is Nothing Then Continue For
 
-                ' The Equals2D query is followed by a stricter check here. Both geometries must
+                ' The candidate query is followed by a stricter check here. Both geometries must
                 ' share the OGC type, have equal area (polygons) or length (lines), the same
                 ' vertex count and matching coordinates. Area and Length are compared exactly,
                 ' without tolerance.
@@ -656,7 +656,7 @@ NextOrt:
 
         If oSpatialResult.Count = 0 Then Return False
 
-        SetResult(oSpatialResult, eSearchSpatialOrte.identicalOrte)
+        SetResult(oSpatialResult, eSearchSpatialOrte.Identical)
 
         Return True
 
@@ -787,7 +787,7 @@ NextOrt:
 
         If oSpatialResult.Count = 0 Then Return False
 
-        SetResult(oSpatialResult, eSearchSpatialOrte.nearOrte)
+        SetResult(oSpatialResult, eSearchSpatialOrte.Near)
 
         Return True
 
@@ -858,7 +858,7 @@ NextOrt:
         With GridGroupingControl
 
 
-            .FilterBarModus = clsEnums.eFilterBarModus.Show_Top
+            .FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.Simple
             .IsShowFilterBar = False
 
             .IsUseAlternatingRowColor = Application.Optionen.AppSettings.IsShowGrid2Farbig
@@ -944,7 +944,7 @@ NextOrt:
             .ColumnCaptions_Set("Beobachtungen", "Beobachtungen Suchort")
 
             Select Case Modus
-                Case eSearchSpatialOrte.nearOrte
+                Case eSearchSpatialOrte.Near
                     .ColumnCaptions_Set("Ortsbezeichnung_Identical", "naher Ort")
                     .ColumnCaptions_Set("Pfad_Identical", "Pfad naher Ort")
                     .ColumnCaptions_Set("Beobachtungen_Identical", "Beobachtungen naher Ort")
@@ -953,21 +953,21 @@ NextOrt:
                     .ExcludeColumns.Remove("Entfernung")
                     KryptonHeader.Values.Heading = "Räumlich nahe Orte"
 
-                Case eSearchSpatialOrte.intersectsOrte
+                Case eSearchSpatialOrte.Intersects
                     .ColumnCaptions_Set("Ortsbezeichnung_Identical", "geschnittener Ort")
                     .ColumnCaptions_Set("Pfad_Identical", "Pfad geschnittener Ort")
                     .ColumnCaptions_Set("Beobachtungen_Identical", "Beobachtungen geschnittener Ort")
                     .ExcludeColumns.Add("Entfernung")
                     KryptonHeader.Values.Heading = "Räumlich geschnittene Orte"
 
-                Case eSearchSpatialOrte.identicalOrte
+                Case eSearchSpatialOrte.Identical
                     .ColumnCaptions_Set("Ortsbezeichnung_Identical", "identischer Ort")
                     .ColumnCaptions_Set("Pfad_Identical", "Pfad identischer Ort")
                     .ColumnCaptions_Set("Beobachtungen_Identical", "Beobachtungen identischer Ort")
                     .ExcludeColumns.Add("Entfernung")
                     KryptonHeader.Values.Heading = "Räumlich identische Orte"
 
-                Case eSearchSpatialOrte.containsOrte
+                Case eSearchSpatialOrte.Contains
                     .ColumnCaptions_Set("Ortsbezeichnung_Identical", "enthaltener Ort")
                     .ColumnCaptions_Set("Pfad_Identical", "Pfad enthaltener Ort")
                     .ColumnCaptions_Set("Beobachtungen_Identical", "Beobachtungen enthaltener Ort")

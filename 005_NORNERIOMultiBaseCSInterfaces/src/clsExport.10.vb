@@ -191,7 +191,7 @@ Partial Public Class clsExport
         ' the plain warning.
         Select Case Type
 
-            Case eExportTypes.MBCS_MultiBaseCS, eExportTypes.MBCS_Observations, eExportTypes.MBCS_Places, eExportTypes.MBCS_Parents
+            Case eExportTypes.MBCS_MultiBaseCS
 
                 If _Export_MBCS_MultiBaseCS IsNot Nothing Then AdditionalErrorMessage = _Export_MBCS_MultiBaseCS.WorkErrorMessage
 

@@ -12,12 +12,12 @@ Partial Public Class clsExport
 
 
     ' Die Klassen für die Exports zu verschiedenen Zielen
-    Private WithEvents _Export_REST_Batlas As clsExport_REST_Batlas
+    ' set aside: clsExport_REST_Batlas not in the build: Private WithEvents _Export_REST_Batlas As clsExport_REST_Batlas
 
-    Private WithEvents _Export_BFN_Monitoring_Shape As clsExport_BFN_Monitoring_Shape
-    Private WithEvents _Export_FFH_Excel As clsExport_FFH_Excel
+    ' set aside: clsExport_BFN_Monitoring_Shape not in the build: Private WithEvents _Export_BFN_Monitoring_Shape As clsExport_BFN_Monitoring_Shape
+    ' set aside: clsExport_FFH_Excel not in the build: Private WithEvents _Export_FFH_Excel As clsExport_FFH_Excel
     Private WithEvents _Export_DarwinCore As clsExport_DarwinCore
-    Private WithEvents _Export_FFH_PDF As clsExport_FFH_PDF
+    ' set aside: clsExport_FFH_PDF not in the build: Private WithEvents _Export_FFH_PDF As clsExport_FFH_PDF
 
 
     ' Event für das Anzeigen einer Progress/WaitBar
@@ -27,42 +27,20 @@ Partial Public Class clsExport
 
     ' Eventbehandlung um das Ereignis, wenn der Export abgeschlossen ist
     Private Sub _Export_WorkDone() Handles _
-                _Export_BFN_Monitoring_Arten.WorkDone, _
-                _Export_BFN_Monitoring_Arten_Bulk.WorkDone, _
-                _Export_BFN_Monitoring_Arten_Verbreitung.WorkDone, _
-                _Export_BFN_Monitoring_LRT.WorkDone, _
-                _Export_BFN_Monitoring_LRT_Bulk.WorkDone, _
-                _Export_BFN_Monitoring_Shape.WorkDone, _
-                _Export_BirdBase.WorkDone, _
                 _Export_DarwinCore.WorkDone, _
-                _Export_Excel_Beobachtungen.WorkDone, _
-                _Export_FFH_Excel.WorkDone, _
-                _Export_FFH_PDF.WorkDone, _
                 _Export_FloraMV.WorkDone, _
                 _Export_FlorWin.WorkDone, _
                 _Export_Insectis.WorkDone, _
                 _Export_Mark_BatBase.WorkDone, _
                 _Export_MBCS_MultiBaseCS.WorkDone, _
-                _Export_MBFiles.WorkDone, _
                 _Export_MDB_BatBase.WorkDone, _
-                _Export_MDB_Beobachtungen.WorkDone, _
-                _Export_REST_Batlas.WorkDone, _
                 _Export_REST_Coleoweb.WorkDone, _
                 _Export_REST_InSax.WorkDone, _
                 _Export_REST_Naturgucker.WorkDone, _
-                _Export_REST_Ornitho.WorkDone, _
                 _Export_REST_Werbeo.WorkDone, _
-                _Export_Shape_BatBase.WorkDone, _
-                _Export_Shape_Beobachtungen.WorkDone, _
-                _Export_Shape_Orte.WorkDone, _
-                _Export_Shape_Orte_Transponiert.WorkDone, _
-                _Export_Shape_Raster.WorkDone, _
                 _Export_Shape_Verbreitungsgebiet.WorkDone, _
                 _Export_Table.WorkDone, _
                 _Export_Cloud.WorkDone, _
-                _Export_XML_Beobachtungen.WorkDone, _
-                _Export_XML_Habides_Plus.WorkDone, _
-                _Export_CSV_BatBase.WorkDone, _
                 _Export_CSV_KBS.WorkDone, _
                 _Export_CSV_Wolf.WorkDone, _
                 _Export_MDB_Bundeslandvorkommen.WorkDone
@@ -76,7 +54,7 @@ Partial Public Class clsExport
         _Time_Ende = Now
 
         Select Case _Type
-            Case eExportTypes.MBCS_MultiBaseCS, eExportTypes.MBCS_MultiBaseCS_2
+            Case eExportTypes.MBCS_MultiBaseCS, eExportTypes.MBCS_MultiBaseCS
 
                 ' Verarbeitungszeit berechnen
                 If _Time_Start IsNot Nothing AndAlso _Time_Ende IsNot Nothing Then
@@ -105,9 +83,9 @@ Partial Public Class clsExport
                 End If
 
             ' These targets log only the duration. No file name or access code is recorded.
-            Case eExportTypes.CSV_BatBase, eExportTypes.CSV_KBS,
+            Case eExportTypes.CSV_BatBase, 
                        eExportTypes.CSV_Wolf, eExportTypes.REST_Naturgucker,
-                       eExportTypes.Cloud, eExportTypes.REST_Ornitho,
+                       eExportTypes.MBCS_Cloud, eExportTypes.REST_Ornitho,
                        eExportTypes.REST_Werbeo
                 ' Verarbeitungszeit berechnen
                 If _Time_Start IsNot Nothing AndAlso _Time_Ende IsNot Nothing Then
@@ -124,7 +102,7 @@ Partial Public Class clsExport
                     ' GPX exports write two files, so two log entries are added, one for the
                     ' Beringungen file and one for the Wiederfunde file. Without timing, both
                     ' entries name _FileName instead.
-                    Case BaseClasses.clsEnums.eExport_BirdBase_Type.GPXBase_1, BaseClasses.clsEnums.eExport_BirdBase_Type.GPXBase_2
+                    Case BaseClasses.clsEnums.eExport_BirdBase_Type.Beobachtungen_SDF, BaseClasses.clsEnums.eExport_BirdBase_Type.Beobachtungen_SDF_4
 
                         If _Time_Start IsNot Nothing AndAlso _Time_Ende IsNot Nothing Then
                             Sekunden = DateDiff(DateInterval.Second, _Time_Start.Value, _Time_Ende.Value)
@@ -173,8 +151,7 @@ Partial Public Class clsExport
         Select Case Type
             ' In a test run no result is shown. Collected FFH errors take precedence over the
             ' success message.
-            Case eExportTypes.Excel_BTM, eExportTypes.Excel,
-                        eExportTypes.XML_Habides_Plus, eExportTypes.FFH_PDF
+            Case eExportTypes.Excel_Beobachtungen, eExportTypes.XML_Habides_Plus
 
                 If Not _IsTestlauf Then
                     If FFHExportErrors.Count > 0 Then
@@ -187,12 +164,7 @@ Partial Public Class clsExport
                 End If
 
             ' Errors in ExportErrors open the error form instead of the success message.
-            Case eExportTypes.CSV_BatBase,
-                     eExportTypes.CSV_KBS,
-                        eExportTypes.CSV_Wolf,
-                        eExportTypes.REST_Naturgucker,
-                        eExportTypes.REST_Ornitho,
-                        eExportTypes.REST_Werbeo
+            Case eExportTypes.CSV_BatBase, eExportTypes.CSV_Wolf, eExportTypes.REST_Naturgucker, eExportTypes.REST_Ornitho, eExportTypes.REST_Werbeo
 
                 If Not _IsTestlauf Then
                     If ExportErrors.Count > 0 Then
@@ -204,7 +176,7 @@ Partial Public Class clsExport
                     End If
                 End If
 
-            Case eExportTypes.Cloud
+            Case eExportTypes.MBCS_Cloud
 
                 If Not _IsTestlauf Then
                     If ExportErrors.Count > 0 Then
@@ -231,12 +203,7 @@ Partial Public Class clsExport
 
             ' These types report through the logs form instead of a message box. Nothing is
             ' shown unless IsShowExportLogsForm is set.
-            Case eExportTypes.MBFiles,
-                    eExportTypes.MBFiles_2,
-                    eExportTypes.FloraMV,
-                    eExportTypes.BatBase,
-                    eExportTypes.Shape,
-                    eExportTypes.BFN_Monitoring
+            Case eExportTypes.MBFiles, eExportTypes.MBFiles, eExportTypes.XML_FloraMV, eExportTypes.MDB_BatBase
 
                 If Not _IsTestlauf Then
                     If IsShowExportLogsForm Then
@@ -246,7 +213,7 @@ Partial Public Class clsExport
 
             ' Unlike the cases above, this case and the Table case do not check _IsTestlauf.
             ' The access-code dialog also appears in a test run.
-            Case eExportTypes.MBCS_MultiBaseCS, eExportTypes.MBCS_MultiBaseCS_2
+            Case eExportTypes.MBCS_MultiBaseCS, eExportTypes.MBCS_MultiBaseCS
                 ' Zugriffscode anzeigen
                 If IsShowExportResultMsgBox Then
                     Antwort = ShowTaskDialog(_App.System.MainWindow, "MultiBaseCS", "Der Export wurde abgeschlossen.", TaskDialogIcon.Information, "Der Zugriffscode lautet: " & _Export_MBCS_MultiBaseCS.Properties.MBCSStorage_ID_Storage & vbCrLf & vbCrLf & "Möchten Sie den Zugriffscode in die Zwischenablage kopieren?", TaskDialogCommonButtons.Ok Or TaskDialogCommonButtons.Cancel, "", 220, "", TaskDialogIcon.Information)
@@ -284,42 +251,20 @@ Partial Public Class clsExport
     ''' record is stored on this path.
     ''' </summary>
     Private Sub _Export_WorkCanceled() Handles _
-                    _Export_BFN_Monitoring_Arten.WorkCanceled,
-                    _Export_BFN_Monitoring_Arten_Bulk.WorkCanceled,
-                    _Export_BFN_Monitoring_Arten_Verbreitung.WorkCanceled,
-                    _Export_BFN_Monitoring_LRT.WorkCanceled,
-                    _Export_BFN_Monitoring_LRT_Bulk.WorkCanceled,
-                    _Export_BFN_Monitoring_Shape.WorkCanceled,
-                    _Export_BirdBase.WorkCanceled,
                     _Export_DarwinCore.WorkCanceled,
-                    _Export_Excel_Beobachtungen.WorkCanceled,
-                    _Export_FFH_Excel.WorkCanceled,
-                    _Export_FFH_PDF.WorkCanceled,
                     _Export_FloraMV.WorkCanceled,
                     _Export_FlorWin.WorkCanceled,
                     _Export_Insectis.WorkCanceled,
                     _Export_Mark_BatBase.WorkCanceled,
                     _Export_MBCS_MultiBaseCS.WorkCanceled,
-                    _Export_MBFiles.WorkCanceled,
                     _Export_MDB_BatBase.WorkCanceled,
-                    _Export_MDB_Beobachtungen.WorkCanceled,
-                    _Export_REST_Batlas.WorkCanceled,
                     _Export_REST_Coleoweb.WorkCanceled,
                     _Export_REST_InSax.WorkCanceled,
                     _Export_REST_Naturgucker.WorkCanceled,
-                    _Export_REST_Ornitho.WorkCanceled,
                     _Export_REST_Werbeo.WorkCanceled,
-                    _Export_Shape_BatBase.WorkCanceled,
-                    _Export_Shape_Beobachtungen.WorkCanceled,
-                    _Export_Shape_Orte.WorkCanceled,
-                    _Export_Shape_Orte_Transponiert.WorkCanceled,
-                    _Export_Shape_Raster.WorkCanceled,
                     _Export_Shape_Verbreitungsgebiet.WorkCanceled,
                     _Export_Table.WorkCanceled,
                     _Export_Cloud.WorkCanceled,
-                    _Export_XML_Beobachtungen.WorkCanceled,
-                    _Export_XML_Habides_Plus.WorkCanceled,
-                    _Export_CSV_BatBase.WorkCanceled,
                     _Export_CSV_KBS.WorkCanceled,
                     _Export_CSV_Wolf.WorkCanceled,
                     _Export_MDB_Bundeslandvorkommen.WorkCanceled
@@ -342,7 +287,7 @@ Partial Public Class clsExport
 
         Select Case Type
             Case eExportTypes.MBFiles, eExportTypes.MBCS_MultiBaseCS,
-                    eExportTypes.MBFiles_2, eExportTypes.MBCS_MultiBaseCS_2
+                    eExportTypes.MBFiles, eExportTypes.MBCS_MultiBaseCS
                 ' Rücksetzen
                 If _Export_MBCS_MultiBaseCS IsNot Nothing Then
                     ' Releasing the instance also detaches its handlers, since the field is
@@ -355,16 +300,6 @@ Partial Public Class clsExport
 
     End Sub
 
-    ''' <summary>
-    ''' Defaults to False, so no success message or access-code dialog appears unless the caller
-    ''' sets this.
-    ''' </summary>
-    Property IsShowExportResultMsgBox As Boolean
-
-    ''' <summary>
-    ''' Defaults to False, so the logs form stays closed unless the caller sets this.
-    ''' </summary>
-    Property IsShowExportLogsForm As Boolean
 
 
 #End Region
@@ -373,46 +308,32 @@ Partial Public Class clsExport
 
     ''' <summary>
     ''' Log category for AddLog, derived from _Type. Any type not listed falls back to
-    ''' Umwandlung.
+    ''' eOtherExport.
     ''' </summary>
     Private ReadOnly Property LogAction As BaseClasses.clsEnums.eAction
         Get
             Select Case _Type
-                Case eExportTypes.BFN_Monitoring
+                ' set aside: eExportTypes declares no BFN_Monitoring (format of another version): Case eExportTypes.BFN_Monitoring
 
-                    Return BaseClasses.clsEnums.eAction.Export_BFN_Monitoring
+                    ' Return BaseClasses.clsEnums.eAction.Export_BFN_Monitoring
 
                 Case eExportTypes.MBFiles,
                     eExportTypes.MBCS_MultiBaseCS,
-                    eExportTypes.MBFiles_2,
-                    eExportTypes.MBCS_MultiBaseCS_2
+                    eExportTypes.MBFiles,
+                    eExportTypes.MBCS_MultiBaseCS
 
-                    Return BaseClasses.clsEnums.eAction.Export_MultiBaseCS
+                    Return BaseClasses.clsEnums.eAction.eDatenbankExport
 
-                Case eExportTypes.KML,
-                        eExportTypes.KML_2,
-                        eExportTypes.Excel_BTM,
-                        eExportTypes.MDB,
-                        eExportTypes.CSV,
-                        eExportTypes.Excel,
-                        eExportTypes.XML_Habides_Plus,
-                        eExportTypes.FFH_PDF
+                Case eExportTypes.MDB_Beobachtungen, eExportTypes.Excel_Beobachtungen, eExportTypes.XML_Habides_Plus
 
-                    Return BaseClasses.clsEnums.eAction.Export_Files
+                    Return BaseClasses.clsEnums.eAction.eExcelExport
 
-                Case eExportTypes.FloraMV,
-                        eExportTypes.GeoJSON,
-                        eExportTypes.XML,
-                        eExportTypes.GML,
-                        eExportTypes.Excel_Movebank,
-                        eExportTypes.Shapefile,
-                        eExportTypes.DarwinCore,
-                        eExportTypes.Insectis
+                Case eExportTypes.XML_FloraMV, eExportTypes.XML_Beobachtungen, eExportTypes.DarwinCore, eExportTypes.MDB_Insectis
 
-                    Return BaseClasses.clsEnums.eAction.Export_Abgabe
+                    Return BaseClasses.clsEnums.eAction.eXML
 
                 Case Else
-                    Return BaseClasses.clsEnums.eAction.Umwandlung
+                    Return BaseClasses.clsEnums.eAction.eOtherExport
             End Select
 
         End Get
@@ -498,8 +419,8 @@ Partial Public Class clsExport
             Select Case _Type
                 Case eExportTypes.MBFiles, _
                     eExportTypes.MBCS_MultiBaseCS, _
-                    eExportTypes.MBFiles_2, _
-                    eExportTypes.MBCS_MultiBaseCS_2
+                    eExportTypes.MBFiles, _
+                    eExportTypes.MBCS_MultiBaseCS
 
                     If _Export_MBCS_MultiBaseCS IsNot Nothing Then
                         Return _Export_MBCS_MultiBaseCS.ExportLogs

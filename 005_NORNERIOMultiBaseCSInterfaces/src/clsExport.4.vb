@@ -18,30 +18,30 @@ Partial Public Class clsExport
     ''' <summary>
     ''' Liste über die entstehenden FFH-Check-Log-Meldungen aus der Function clsFunctions.FFHCheck
     ''' </summary>
-    Public ReadOnly Property FFHExportErrors() As List(Of clsFunctions.udtCheckFFHItems)
+    Public ReadOnly Property FFHExportErrors() As List(Of BaseClasses.clsFunctions.udtCheckFFHItems)
         Get
             ' Only the four monitoring kinds carry FFH check messages. Every other kind, or an
             ' export object not yet created, yields a new empty list, so callers never get
             ' Nothing.
             Select Case _Type
-                Case clsEnums.eExportTypes.BFN_Monitoring_Arten
-                    If _Export_BFN_Monitoring_Arten Is Nothing Then Return New List(Of clsFunctions.udtCheckFFHItems)
-                    Return _Export_BFN_Monitoring_Arten.FFHExportErrors
+                ' set aside: clsExport_BFN_Monitoring_Arten not in the build: Case clsEnums.eExportTypes.BFN_Monitoring_Arten
+                    ' If _Export_BFN_Monitoring_Arten Is Nothing Then Return New List(Of BaseClasses.clsFunctions.udtCheckFFHItems)
+                    ' Return _Export_BFN_Monitoring_Arten.FFHExportErrors
 
-                Case clsEnums.eExportTypes.BFN_Monitoring_LRT
-                    If _Export_BFN_Monitoring_LRT Is Nothing Then Return New List(Of clsFunctions.udtCheckFFHItems)
-                    Return _Export_BFN_Monitoring_LRT.FFHExportErrors
+                ' set aside: clsExport_BFN_Monitoring_LRT not in the build: Case clsEnums.eExportTypes.BFN_Monitoring_LRT
+                    ' If _Export_BFN_Monitoring_LRT Is Nothing Then Return New List(Of BaseClasses.clsFunctions.udtCheckFFHItems)
+                    ' Return _Export_BFN_Monitoring_LRT.FFHExportErrors
 
-                Case clsEnums.eExportTypes.BFN_Monitoring_Arten_Bulk
-                    If _Export_BFN_Monitoring_Arten_Bulk Is Nothing Then Return New List(Of clsFunctions.udtCheckFFHItems)
-                    Return _Export_BFN_Monitoring_Arten_Bulk.FFHExportErrors
+                ' set aside: clsExport_BFN_Monitoring_Arten_Bulk not in the build: Case clsEnums.eExportTypes.BFN_Monitoring_Arten_Bulk
+                    ' If _Export_BFN_Monitoring_Arten_Bulk Is Nothing Then Return New List(Of BaseClasses.clsFunctions.udtCheckFFHItems)
+                    ' Return _Export_BFN_Monitoring_Arten_Bulk.FFHExportErrors
 
-                Case clsEnums.eExportTypes.BFN_Monitoring_LRT_Bulk
-                    If _Export_BFN_Monitoring_LRT_Bulk Is Nothing Then Return New List(Of clsFunctions.udtCheckFFHItems)
-                    Return _Export_BFN_Monitoring_LRT_Bulk.FFHExportErrors
+                ' set aside: clsExport_BFN_Monitoring_LRT_Bulk not in the build: Case clsEnums.eExportTypes.BFN_Monitoring_LRT_Bulk
+                    ' If _Export_BFN_Monitoring_LRT_Bulk Is Nothing Then Return New List(Of BaseClasses.clsFunctions.udtCheckFFHItems)
+                    ' Return _Export_BFN_Monitoring_LRT_Bulk.FFHExportErrors
 
                 Case Else
-                    Return New List(Of clsFunctions.udtCheckFFHItems)
+                    Return New List(Of BaseClasses.clsFunctions.udtCheckFFHItems)
             End Select
         End Get
     End Property
@@ -60,9 +60,9 @@ Partial Public Class clsExport
                     If _Export_REST_Naturgucker Is Nothing Then Return New List(Of clsLogItem)
                     Return _Export_REST_Naturgucker.ExportErrors
 
-                Case clsEnums.eExportTypes.REST_Ornitho
-                    If _Export_REST_Ornitho Is Nothing Then Return New List(Of clsLogItem)
-                    Return _Export_REST_Ornitho.ExportErrors
+                ' set aside: clsExport_REST_Ornitho not in the build: Case clsEnums.eExportTypes.REST_Ornitho
+                    ' If _Export_REST_Ornitho Is Nothing Then Return New List(Of clsLogItem)
+                    ' Return _Export_REST_Ornitho.ExportErrors
 
                 Case clsEnums.eExportTypes.REST_InSax
                     If _Export_REST_InSax Is Nothing Then Return New List(Of clsLogItem)
@@ -72,9 +72,9 @@ Partial Public Class clsExport
                     If _Export_REST_Werbeo Is Nothing Then Return New List(Of clsLogItem)
                     Return _Export_REST_Werbeo.ExportErrors
 
-                Case clsEnums.eExportTypes.REST_Batlas
-                    If _Export_REST_Batlas Is Nothing Then Return New List(Of clsLogItem)
-                    Return _Export_REST_Batlas.ExportErrors
+                ' set aside: clsExport_REST_Batlas not in the build: Case clsEnums.eExportTypes.REST_Batlas
+                    ' If _Export_REST_Batlas Is Nothing Then Return New List(Of clsLogItem)
+                    ' Return _Export_REST_Batlas.ExportErrors
 
                 Case Else
                     Return New List(Of clsLogItem)

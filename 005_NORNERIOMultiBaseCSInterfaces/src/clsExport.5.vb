@@ -51,33 +51,33 @@ Partial Public Class clsExport
             Select Case _Type
                 ' Storage types get the access code in a Select of its own, run before the
                 ' counters, so it is always the first row of the table.
-                Case clsEnums.eExportTypes.MBCS_MultiBaseCS_Storage, clsEnums.eExportTypes.MBCS_MultiBaseCS_Auswahl_Storage
-                    dr = dt.Rows.Add()
-                    With dr
-                        .Item("Eigenschaft") = "Zugriffscode"
-                        ' Each branch in this property reads only the exporter field for its own
-                        ' type. That field must be set whenever _Type selects the branch, or the
-                        ' read raises NullReferenceException.
-                        .Item("Wert") = _Export_MBCS_MultiBaseCS.Properties.MBCSStorage_ID_Storage
-                    End With
+                ' set aside: eExportTypes declares no MBCS_MultiBaseCS_Auswahl_Storage/MBCS_MultiBaseCS_Storage (format of another version): Case clsEnums.eExportTypes.MBCS_MultiBaseCS_Storage, clsEnums.eExportTypes.MBCS_MultiBaseCS_Auswahl_Storage
+                    ' dr = dt.Rows.Add()
+                    ' With dr
+                        ' .Item("Eigenschaft") = "Zugriffscode"
+                        ' ' Each branch in this property reads only the exporter field for its own
+                        ' ' type. That field must be set whenever _Type selects the branch, or the
+                        ' ' read raises NullReferenceException.
+                        ' .Item("Wert") = _Export_MBCS_MultiBaseCS.Properties.MBCSStorage_ID_Storage
+                    ' End With
             End Select
 
             Select Case _Type
                 ' Observations, additional fields, places, observers, origin entries, collections
                 ' and atlases always get a row, even at zero. All other tables get a row only when
                 ' their count is above zero, so the set of rows varies between runs.
-                Case clsEnums.eExportTypes.MBCS_MultiBaseCS, clsEnums.eExportTypes.MBCS_MultiBaseCS_Storage, clsEnums.eExportTypes.MBCS_MultiBaseCS_Auswahl, clsEnums.eExportTypes.MBCS_MultiBaseCS_Auswahl_Storage
+                Case clsEnums.eExportTypes.MBCS_MultiBaseCS
                     dr = dt.Rows.Add()
                     With dr
                         .Item("Eigenschaft") = "exportierte Beobachtungen"
-                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_MBCS_MultiBaseCS.Counter(clsTables.eTables.Beobachtungen))
+                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_MBCS_MultiBaseCS.Counter(clsTables.eTables.tblDaten))
                     End With
                     dr = dt.Rows.Add()
                     With dr
                         .Item("Eigenschaft") = "exportierte Zusatzfelder"
-                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_MBCS_MultiBaseCS.Counter(clsTables.eTables.Zusatzfelder))
+                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_MBCS_MultiBaseCS.Counter(clsTables.eTables.tblDatenZusatz))
                     End With
-                    count = _Export_MBCS_MultiBaseCS.Counter(clsTables.eTables.Anzahlwerte)
+                    count = _Export_MBCS_MultiBaseCS.Counter(clsTables.eTables.tblDatenAnzahl)
                     If count > 0 Then
                         dr = dt.Rows.Add()
                         With dr
@@ -85,7 +85,7 @@ Partial Public Class clsExport
                             .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(count)
                         End With
                     End If
-                    count = _Export_MBCS_MultiBaseCS.Counter(clsTables.eTables.Monitoring)
+                    count = _Export_MBCS_MultiBaseCS.Counter(clsTables.eTables.tblMonitoringDaten)
                     If count > 0 Then
                         dr = dt.Rows.Add()
                         With dr
@@ -93,7 +93,7 @@ Partial Public Class clsExport
                             .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(count)
                         End With
                     End If
-                    count = _Export_MBCS_MultiBaseCS.Counter(clsTables.eTables.Aufnahmen)
+                    count = _Export_MBCS_MultiBaseCS.Counter(clsTables.eTables.tblAufnahme)
                     If count > 0 Then
                         dr = dt.Rows.Add()
                         With dr
@@ -101,7 +101,7 @@ Partial Public Class clsExport
                             .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(count)
                         End With
                     End If
-                    count = _Export_MBCS_MultiBaseCS.Counter(clsTables.eTables.Aufnahmedetails)
+                    count = _Export_MBCS_MultiBaseCS.Counter(clsTables.eTables.tblAufnahmeDetails)
                     If count > 0 Then
                         dr = dt.Rows.Add()
                         With dr
@@ -112,9 +112,9 @@ Partial Public Class clsExport
                     dr = dt.Rows.Add()
                     With dr
                         .Item("Eigenschaft") = "exportierte Orte und Gebiete (inkl. übergeordneter Baumstruktur)"
-                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_MBCS_MultiBaseCS.Counter(clsTables.eTables.Orte))
+                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_MBCS_MultiBaseCS.Counter(clsTables.eTables.tblGeometrie))
                     End With
-                    count = _Export_MBCS_MultiBaseCS.Counter(clsTables.eTables.Ortsdetails)
+                    count = _Export_MBCS_MultiBaseCS.Counter(clsTables.eTables.tblGeometrieDetails)
                     If count > 0 Then
                         dr = dt.Rows.Add()
                         With dr
@@ -122,7 +122,7 @@ Partial Public Class clsExport
                             .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(count)
                         End With
                     End If
-                    count = _Export_MBCS_MultiBaseCS.Counter(clsTables.eTables.RaeumlicheEinheiten)
+                    count = _Export_MBCS_MultiBaseCS.Counter(clsTables.eTables.tblRegionen)
                     If count > 0 Then
                         dr = dt.Rows.Add()
                         With dr
@@ -139,9 +139,9 @@ Partial Public Class clsExport
                         Else
                             .Item("Eigenschaft") = "exportierte Beobachter"
                         End If
-                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_MBCS_MultiBaseCS.Counter(clsTables.eTables.Beobachter))
+                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_MBCS_MultiBaseCS.Counter(clsTables.eTables.tblBeobachter))
                     End With
-                    count = _Export_MBCS_MultiBaseCS.Counter(clsTables.eTables.Ringserien)
+                    count = _Export_MBCS_MultiBaseCS.Counter(clsTables.eTables.tblRingserien)
                     If count > 0 Then
                         dr = dt.Rows.Add()
                         With dr
@@ -149,7 +149,7 @@ Partial Public Class clsExport
                             .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(count)
                         End With
                     End If
-                    count = _Export_MBCS_MultiBaseCS.Counter(clsTables.eTables.Ringe)
+                    count = _Export_MBCS_MultiBaseCS.Counter(clsTables.eTables.tblRinge)
                     If count > 0 Then
                         dr = dt.Rows.Add()
                         With dr
@@ -160,19 +160,19 @@ Partial Public Class clsExport
                     dr = dt.Rows.Add()
                     With dr
                         .Item("Eigenschaft") = "exportierte Herkunfts-Einträge"
-                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_MBCS_MultiBaseCS.Counter(clsTables.eTables.Herkunft))
+                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_MBCS_MultiBaseCS.Counter(clsTables.eTables.tblHerkunft))
                     End With
                     dr = dt.Rows.Add()
                     With dr
                         .Item("Eigenschaft") = "exportierte Sammlungen"
-                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_MBCS_MultiBaseCS.Counter(clsTables.eTables.Sammlungen))
+                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_MBCS_MultiBaseCS.Counter(clsTables.eTables.tblSammlung))
                     End With
                     dr = dt.Rows.Add()
                     With dr
                         .Item("Eigenschaft") = "exportierte Atlanten"
-                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_MBCS_MultiBaseCS.Counter(clsTables.eTables.Atlanten))
+                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_MBCS_MultiBaseCS.Counter(clsTables.eTables.tblAtlas))
                     End With
-                    count = _Export_MBCS_MultiBaseCS.Counter(clsTables.eTables.Literatur)
+                    count = _Export_MBCS_MultiBaseCS.Counter(clsTables.eTables.tblLiteratur)
                     If count > 0 Then
                         dr = dt.Rows.Add()
                         With dr
@@ -180,7 +180,7 @@ Partial Public Class clsExport
                             .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(count)
                         End With
                     End If
-                    count = _Export_MBCS_MultiBaseCS.Counter(clsTables.eTables.FFH_Arten)
+                    count = _Export_MBCS_MultiBaseCS.Counter(clsTables.eTables.tblFFHBewertung)
                     If count > 0 Then
                         dr = dt.Rows.Add()
                         With dr
@@ -188,7 +188,7 @@ Partial Public Class clsExport
                             .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(count)
                         End With
                     End If
-                    count = _Export_MBCS_MultiBaseCS.Counter(clsTables.eTables.FFH_LRT)
+                    count = _Export_MBCS_MultiBaseCS.Counter(clsTables.eTables.tblFFHLRTBewertung)
                     If count > 0 Then
                         dr = dt.Rows.Add()
                         With dr
@@ -201,7 +201,7 @@ Partial Public Class clsExport
                     ' finished, or not finished. [Type] returns the same _Type field used by the
                     ' outer Select.
                     Select Case [Type]
-                        Case clsEnums.eExportTypes.MBCS_MultiBaseCS, clsEnums.eExportTypes.MBCS_MultiBaseCS_Storage
+                        Case clsEnums.eExportTypes.MBCS_MultiBaseCS
                             If _Export_MBCS_MultiBaseCS.Properties.ExportDocuments_ToFile Then
                                 If _Export_MBCS_MultiBaseCS.Properties.ExportDocuments_ToFile_Result Then
                                     dr = dt.Rows.Add()
@@ -263,22 +263,22 @@ Partial Public Class clsExport
                         .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_REST_Werbeo.NumToWork - _Export_REST_Werbeo.NumWorkDone)
                     End With
 
-                Case clsEnums.eExportTypes.REST_Batlas
-                    dr = dt.Rows.Add()
-                    With dr
-                        .Item("Eigenschaft") = "zu verarbeitende Elemente"
-                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_REST_Batlas.NumToWork)
-                    End With
-                    dr = dt.Rows.Add()
-                    With dr
-                        .Item("Eigenschaft") = "exportierte Elemente"
-                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_REST_Batlas.NumWorkDone)
-                    End With
-                    dr = dt.Rows.Add()
-                    With dr
-                        .Item("Eigenschaft") = "übersprunge Elemente"
-                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_REST_Batlas.NumToWork - _Export_REST_Batlas.NumWorkDone)
-                    End With
+                ' set aside: clsExport_REST_Batlas not in the build: Case clsEnums.eExportTypes.REST_Batlas
+                    ' dr = dt.Rows.Add()
+                    ' With dr
+                        ' .Item("Eigenschaft") = "zu verarbeitende Elemente"
+                        ' .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_REST_Batlas.NumToWork)
+                    ' End With
+                    ' dr = dt.Rows.Add()
+                    ' With dr
+                        ' .Item("Eigenschaft") = "exportierte Elemente"
+                        ' .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_REST_Batlas.NumWorkDone)
+                    ' End With
+                    ' dr = dt.Rows.Add()
+                    ' With dr
+                        ' .Item("Eigenschaft") = "übersprunge Elemente"
+                        ' .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_REST_Batlas.NumToWork - _Export_REST_Batlas.NumWorkDone)
+                    ' End With
 
                 Case clsEnums.eExportTypes.REST_Coleoweb
                     dr = dt.Rows.Add()
@@ -297,22 +297,22 @@ Partial Public Class clsExport
                         .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_REST_Coleoweb.NumToWork - _Export_REST_Coleoweb.NumWorkDone)
                     End With
 
-                Case clsEnums.eExportTypes.REST_Ornitho
-                    dr = dt.Rows.Add()
-                    With dr
-                        .Item("Eigenschaft") = "zu verarbeitende Elemente"
-                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_REST_Ornitho.NumToWork)
-                    End With
-                    dr = dt.Rows.Add()
-                    With dr
-                        .Item("Eigenschaft") = "exportierte Elemente"
-                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_REST_Ornitho.NumWorkDone)
-                    End With
-                    dr = dt.Rows.Add()
-                    With dr
-                        .Item("Eigenschaft") = "übersprunge Elemente"
-                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_REST_Ornitho.NumToWork - _Export_REST_Ornitho.NumWorkDone)
-                    End With
+                ' set aside: clsExport_REST_Ornitho not in the build: Case clsEnums.eExportTypes.REST_Ornitho
+                    ' dr = dt.Rows.Add()
+                    ' With dr
+                        ' .Item("Eigenschaft") = "zu verarbeitende Elemente"
+                        ' .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_REST_Ornitho.NumToWork)
+                    ' End With
+                    ' dr = dt.Rows.Add()
+                    ' With dr
+                        ' .Item("Eigenschaft") = "exportierte Elemente"
+                        ' .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_REST_Ornitho.NumWorkDone)
+                    ' End With
+                    ' dr = dt.Rows.Add()
+                    ' With dr
+                        ' .Item("Eigenschaft") = "übersprunge Elemente"
+                        ' .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_REST_Ornitho.NumToWork - _Export_REST_Ornitho.NumWorkDone)
+                    ' End With
 
                 Case clsEnums.eExportTypes.REST_InSax
                     dr = dt.Rows.Add()
@@ -342,7 +342,7 @@ Partial Public Class clsExport
                         .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_REST_InSax.NumWorkError)
                     End With
 
-                Case clsEnums.eExportTypes.Cloud
+                Case clsEnums.eExportTypes.MBCS_Cloud
                     dr = dt.Rows.Add()
                     With dr
                         .Item("Eigenschaft") = "zu verarbeitende Elemente"
@@ -361,105 +361,105 @@ Partial Public Class clsExport
 
                 ' Shape and GeoPackage both report through _Export_Shape_Beobachtungen, so that
                 ' exporter must be set for either type.
-                Case clsEnums.eExportTypes.Shape_Beobachtungen, clsEnums.eExportTypes.GeoPackage_Beobachtungen
-                    dr = dt.Rows.Add()
-                    With dr
-                        .Item("Eigenschaft") = "zu verarbeitende Elemente"
-                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Shape_Beobachtungen.NumToWork)
-                    End With
-                    dr = dt.Rows.Add()
-                    With dr
-                        .Item("Eigenschaft") = "exportierte Elemente"
-                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Shape_Beobachtungen.NumWorkDone)
-                    End With
-                    dr = dt.Rows.Add()
-                    With dr
-                        ' Shape and GeoPackage show no derived skipped total. Instead, each skip
-                        ' reason and each coordinate adjustment is listed from its own counter.
-                        .Item("Eigenschaft") = "Übersprungene Elemente (Verwendung)"
-                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Shape_Beobachtungen.NumNoUsage)
-                    End With
-                    dr = dt.Rows.Add()
-                    With dr
-                        .Item("Eigenschaft") = "Übersprungene Elemente (keine Koordinate)"
-                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Shape_Beobachtungen.NumNoCoordinates)
-                    End With
-                    dr = dt.Rows.Add()
-                    With dr
-                        .Item("Eigenschaft") = "Übersprungene Elemente (keine ausreichende Genauigkeit)"
-                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Shape_Beobachtungen.NumNoEnoughToleranz)
-                    End With
-                    dr = dt.Rows.Add()
-                    With dr
-                        .Item("Eigenschaft") = "Übersprungene Elemente (konnten nicht projiziert werden)"
-                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Shape_Beobachtungen.NumNoReproject)
-                    End With
-                    dr = dt.Rows.Add()
-                    With dr
-                        .Item("Eigenschaft") = "Angepasste Koordinate (keine ausreichende Genauigkeit)"
-                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Shape_Beobachtungen.NumUseToleranz)
-                    End With
-                    dr = dt.Rows.Add()
-                    With dr
-                        .Item("Eigenschaft") = "Angepasste Koordinate (Herausgabegenauigkeit)"
-                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Shape_Beobachtungen.NumUseHerausgabe)
-                    End With
+                ' set aside: clsExport_Shape_Beobachtungen not in the build: Case clsEnums.eExportTypes.Shape_Beobachtungen, clsEnums.eExportTypes.GeoPackage_Beobachtungen
+                    ' dr = dt.Rows.Add()
+                    ' With dr
+                        ' .Item("Eigenschaft") = "zu verarbeitende Elemente"
+                        ' .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Shape_Beobachtungen.NumToWork)
+                    ' End With
+                    ' dr = dt.Rows.Add()
+                    ' With dr
+                        ' .Item("Eigenschaft") = "exportierte Elemente"
+                        ' .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Shape_Beobachtungen.NumWorkDone)
+                    ' End With
+                    ' dr = dt.Rows.Add()
+                    ' With dr
+                        ' ' Shape and GeoPackage show no derived skipped total. Instead, each skip
+                        ' ' reason and each coordinate adjustment is listed from its own counter.
+                        ' .Item("Eigenschaft") = "Übersprungene Elemente (Verwendung)"
+                        ' .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Shape_Beobachtungen.NumNoUsage)
+                    ' End With
+                    ' dr = dt.Rows.Add()
+                    ' With dr
+                        ' .Item("Eigenschaft") = "Übersprungene Elemente (keine Koordinate)"
+                        ' .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Shape_Beobachtungen.NumNoCoordinates)
+                    ' End With
+                    ' dr = dt.Rows.Add()
+                    ' With dr
+                        ' .Item("Eigenschaft") = "Übersprungene Elemente (keine ausreichende Genauigkeit)"
+                        ' .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Shape_Beobachtungen.NumNoEnoughToleranz)
+                    ' End With
+                    ' dr = dt.Rows.Add()
+                    ' With dr
+                        ' .Item("Eigenschaft") = "Übersprungene Elemente (konnten nicht projiziert werden)"
+                        ' .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Shape_Beobachtungen.NumNoReproject)
+                    ' End With
+                    ' dr = dt.Rows.Add()
+                    ' With dr
+                        ' .Item("Eigenschaft") = "Angepasste Koordinate (keine ausreichende Genauigkeit)"
+                        ' .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Shape_Beobachtungen.NumUseToleranz)
+                    ' End With
+                    ' dr = dt.Rows.Add()
+                    ' With dr
+                        ' .Item("Eigenschaft") = "Angepasste Koordinate (Herausgabegenauigkeit)"
+                        ' .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Shape_Beobachtungen.NumUseHerausgabe)
+                    ' End With
 
                 ' Excel reports the same rows as Shape minus the no-coordinate and both tolerance
                 ' rows. MDB below follows the same layout.
-                Case clsEnums.eExportTypes.Excel_Beobachtungen
-                    dr = dt.Rows.Add()
-                    With dr
-                        .Item("Eigenschaft") = "zu verarbeitende Elemente"
-                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Excel_Beobachtungen.NumToWork)
-                    End With
-                    dr = dt.Rows.Add()
-                    With dr
-                        .Item("Eigenschaft") = "exportierte Elemente"
-                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Excel_Beobachtungen.NumWorkDone)
-                    End With
-                    dr = dt.Rows.Add()
-                    With dr
-                        .Item("Eigenschaft") = "Übersprungene Elemente (Verwendung)"
-                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Excel_Beobachtungen.NumNoUsage)
-                    End With
-                    dr = dt.Rows.Add()
-                    With dr
-                        .Item("Eigenschaft") = "Übersprungene Elemente (konnten nicht projiziert werden)"
-                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Excel_Beobachtungen.NumNoReproject)
-                    End With
-                    dr = dt.Rows.Add()
-                    With dr
-                        .Item("Eigenschaft") = "Angepasste Koordinate (Herausgabegenauigkeit)"
-                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Excel_Beobachtungen.NumUseHerausgabe)
-                    End With
+                ' set aside: clsExport_Excel_Beobachtungen not in the build: Case clsEnums.eExportTypes.Excel_Beobachtungen
+                    ' dr = dt.Rows.Add()
+                    ' With dr
+                        ' .Item("Eigenschaft") = "zu verarbeitende Elemente"
+                        ' .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Excel_Beobachtungen.NumToWork)
+                    ' End With
+                    ' dr = dt.Rows.Add()
+                    ' With dr
+                        ' .Item("Eigenschaft") = "exportierte Elemente"
+                        ' .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Excel_Beobachtungen.NumWorkDone)
+                    ' End With
+                    ' dr = dt.Rows.Add()
+                    ' With dr
+                        ' .Item("Eigenschaft") = "Übersprungene Elemente (Verwendung)"
+                        ' .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Excel_Beobachtungen.NumNoUsage)
+                    ' End With
+                    ' dr = dt.Rows.Add()
+                    ' With dr
+                        ' .Item("Eigenschaft") = "Übersprungene Elemente (konnten nicht projiziert werden)"
+                        ' .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Excel_Beobachtungen.NumNoReproject)
+                    ' End With
+                    ' dr = dt.Rows.Add()
+                    ' With dr
+                        ' .Item("Eigenschaft") = "Angepasste Koordinate (Herausgabegenauigkeit)"
+                        ' .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Excel_Beobachtungen.NumUseHerausgabe)
+                    ' End With
 
-                Case clsEnums.eExportTypes.MDB_Beobachtungen
-                    dr = dt.Rows.Add()
-                    With dr
-                        .Item("Eigenschaft") = "zu verarbeitende Elemente"
-                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_MDB_Beobachtungen.NumToWork)
-                    End With
-                    dr = dt.Rows.Add()
-                    With dr
-                        .Item("Eigenschaft") = "exportierte Elemente"
-                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_MDB_Beobachtungen.NumWorkDone)
-                    End With
-                    dr = dt.Rows.Add()
-                    With dr
-                        .Item("Eigenschaft") = "Übersprungene Elemente (Verwendung)"
-                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_MDB_Beobachtungen.NumNoUsage)
-                    End With
-                    dr = dt.Rows.Add()
-                    With dr
-                        .Item("Eigenschaft") = "Übersprungene Elemente (konnten nicht projiziert werden)"
-                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_MDB_Beobachtungen.NumNoReproject)
-                    End With
-                    dr = dt.Rows.Add()
-                    With dr
-                        .Item("Eigenschaft") = "Angepasste Koordinate (Herausgabegenauigkeit)"
-                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_MDB_Beobachtungen.NumUseHerausgabe)
-                    End With
+                ' set aside: clsExport_MDB_Beobachtungen not in the build: Case clsEnums.eExportTypes.MDB_Beobachtungen
+                    ' dr = dt.Rows.Add()
+                    ' With dr
+                        ' .Item("Eigenschaft") = "zu verarbeitende Elemente"
+                        ' .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_MDB_Beobachtungen.NumToWork)
+                    ' End With
+                    ' dr = dt.Rows.Add()
+                    ' With dr
+                        ' .Item("Eigenschaft") = "exportierte Elemente"
+                        ' .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_MDB_Beobachtungen.NumWorkDone)
+                    ' End With
+                    ' dr = dt.Rows.Add()
+                    ' With dr
+                        ' .Item("Eigenschaft") = "Übersprungene Elemente (Verwendung)"
+                        ' .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_MDB_Beobachtungen.NumNoUsage)
+                    ' End With
+                    ' dr = dt.Rows.Add()
+                    ' With dr
+                        ' .Item("Eigenschaft") = "Übersprungene Elemente (konnten nicht projiziert werden)"
+                        ' .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_MDB_Beobachtungen.NumNoReproject)
+                    ' End With
+                    ' dr = dt.Rows.Add()
+                    ' With dr
+                        ' .Item("Eigenschaft") = "Angepasste Koordinate (Herausgabegenauigkeit)"
+                        ' .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_MDB_Beobachtungen.NumUseHerausgabe)
+                    ' End With
             End Select
 
             ds.Tables.Add(dt)

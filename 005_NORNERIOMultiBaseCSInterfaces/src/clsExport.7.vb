@@ -26,22 +26,22 @@ Partial Public Class clsExport
 
                 ' The Sachsen variant has no exporter of its own and reports progress from the
                 ' same FFH Excel object.
-                Case clsEnums.eExportTypes.BFN_Monitoring_FFH_Excel, clsEnums.eExportTypes.BFN_Monitoring_FFH_Excel_Sachsen
-                    If _Export_FFH_Excel Is Nothing = True Then Return 0
-                    Return _Export_FFH_Excel.NumWorkDone
+                ' set aside: clsExport_FFH_Excel not in the build: Case clsEnums.eExportTypes.BFN_Monitoring_FFH_Excel, clsEnums.eExportTypes.BFN_Monitoring_FFH_Excel_Sachsen
+                    ' If _Export_FFH_Excel Is Nothing = True Then Return 0
+                    ' Return _Export_FFH_Excel.NumWorkDone
 
                 ' The Sachsen variant reads the same FFH PDF object as the plain variant.
-                Case clsEnums.eExportTypes.BFN_Monitoring_FFH_PDF, clsEnums.eExportTypes.BFN_Monitoring_FFH_PDF_Sachsen
-                    If _Export_FFH_PDF Is Nothing = True Then Return 0
-                    Return _Export_FFH_PDF.NumWorkDone
+                ' set aside: clsExport_FFH_PDF not in the build: Case clsEnums.eExportTypes.BFN_Monitoring_FFH_PDF, clsEnums.eExportTypes.BFN_Monitoring_FFH_PDF_Sachsen
+                    ' If _Export_FFH_PDF Is Nothing = True Then Return 0
+                    ' Return _Export_FFH_PDF.NumWorkDone
 
                 Case clsEnums.eExportTypes.DarwinCore
                     If _Export_DarwinCore Is Nothing = True Then Return 0
                     Return _Export_DarwinCore.NumWorkDone
 
-                Case clsEnums.eExportTypes.BFN_Monitoring_Excel_Art_Verbreitung
-                    If _Export_BFN_Monitoring_Arten_Verbreitung Is Nothing = True Then Return 0
-                    Return _Export_BFN_Monitoring_Arten_Verbreitung.NumWorkDone
+                ' set aside: clsExport_BFN_Monitoring_Arten_Verbreitung not in the build: Case clsEnums.eExportTypes.BFN_Monitoring_Excel_Art_Verbreitung
+                    ' If _Export_BFN_Monitoring_Arten_Verbreitung Is Nothing = True Then Return 0
+                    ' Return _Export_BFN_Monitoring_Arten_Verbreitung.NumWorkDone
 
                 Case clsEnums.eExportTypes.CSV_Wolf
                     If _Export_CSV_Wolf Is Nothing = True Then Return 0
@@ -49,68 +49,68 @@ Partial Public Class clsExport
 
                 ' CSV_KBS and CSV_Stadtartenschutz share one exporter, so both report the same
                 ' counter.
-                Case clsEnums.eExportTypes.CSV_KBS, clsEnums.eExportTypes.CSV_Stadtartenschutz
-                    If _Export_CSV_KBS Is Nothing = True Then Return 0
-                    Return _Export_CSV_KBS.NumWorkDone
+                ' set aside: eExportTypes declares no CSV_KBS/CSV_Stadtartenschutz (format of another version): Case clsEnums.eExportTypes.CSV_KBS, clsEnums.eExportTypes.CSV_Stadtartenschutz
+                    ' If _Export_CSV_KBS Is Nothing = True Then Return 0
+                    ' Return _Export_CSV_KBS.NumWorkDone
 
-                Case clsEnums.eExportTypes.FlorWin
+                Case clsEnums.eExportTypes.XML_FlorWin
                     If _Export_FlorWin Is Nothing = True Then Return 0
                     Return _Export_FlorWin.NumWorkDone
 
-                Case clsEnums.eExportTypes.MBFiles
-                    If _Export_MBFiles Is Nothing = True Then Return 0
-                    Return _Export_MBFiles.NumWorkDone
+                ' set aside: clsExport_MBFiles not in the build: Case clsEnums.eExportTypes.MBFiles
+                    ' If _Export_MBFiles Is Nothing = True Then Return 0
+                    ' Return _Export_MBFiles.NumWorkDone
 
-                Case clsEnums.eExportTypes.Shape_Beobachtungen
-                    If _Export_Shape_Beobachtungen Is Nothing = True Then Return 0
-                    Return _Export_Shape_Beobachtungen.NumWorkDone
+                ' set aside: clsExport_Shape_Beobachtungen not in the build: Case clsEnums.eExportTypes.Shape_Beobachtungen
+                    ' If _Export_Shape_Beobachtungen Is Nothing = True Then Return 0
+                    ' Return _Export_Shape_Beobachtungen.NumWorkDone
 
                 ' The Bewertung variant reads the same observation shape exporter as
                 ' Shape_Beobachtungen.
-                Case clsEnums.eExportTypes.Shape_Beobachtungen_Bewertung
-                    If _Export_Shape_Beobachtungen Is Nothing = True Then Return 0
-                    Return _Export_Shape_Beobachtungen.NumWorkDone
+                ' set aside: clsExport_Shape_Beobachtungen not in the build: Case clsEnums.eExportTypes.Shape_Beobachtungen_Bewertung
+                    ' If _Export_Shape_Beobachtungen Is Nothing = True Then Return 0
+                    ' Return _Export_Shape_Beobachtungen.NumWorkDone
 
-                Case clsEnums.eExportTypes.Shape_Orte
-                    If _Export_Shape_Orte Is Nothing = True Then Return 0
-                    Return _Export_Shape_Orte.NumWorkDone
+                ' set aside: clsExport_Shape_Orte not in the build: Case clsEnums.eExportTypes.Shape_Orte
+                    ' If _Export_Shape_Orte Is Nothing = True Then Return 0
+                    ' Return _Export_Shape_Orte.NumWorkDone
 
                 ' The Bewertung variant reads the same location shape exporter as Shape_Orte.
-                Case clsEnums.eExportTypes.Shape_Orte_Bewertung
-                    If _Export_Shape_Orte Is Nothing = True Then Return 0
-                    Return _Export_Shape_Orte.NumWorkDone
+                ' set aside: clsExport_Shape_Orte not in the build: Case clsEnums.eExportTypes.Shape_Orte_Bewertung
+                    ' If _Export_Shape_Orte Is Nothing = True Then Return 0
+                    ' Return _Export_Shape_Orte.NumWorkDone
 
-                Case clsEnums.eExportTypes.Shape_Raster
-                    If _Export_Shape_Raster Is Nothing = True Then Return 0
-                    Return _Export_Shape_Raster.NumWorkDone
+                ' set aside: clsExport_Shape_Raster not in the build: Case clsEnums.eExportTypes.Shape_Raster
+                    ' If _Export_Shape_Raster Is Nothing = True Then Return 0
+                    ' Return _Export_Shape_Raster.NumWorkDone
 
-                Case clsEnums.eExportTypes.FloraMV
+                Case clsEnums.eExportTypes.XML_FloraMV
                     If _Export_FloraMV Is Nothing = True Then Return 0
                     Return _Export_FloraMV.NumWorkDone
 
-                Case clsEnums.eExportTypes.Shape_Orte_Transponiert
-                    If _Export_Shape_Orte_Transponiert Is Nothing = True Then Return 0
-                    Return _Export_Shape_Orte_Transponiert.NumWorkDone
+                ' set aside: clsExport_Shape_Orte_Transponiert not in the build: Case clsEnums.eExportTypes.Shape_Orte_Transponiert
+                    ' If _Export_Shape_Orte_Transponiert Is Nothing = True Then Return 0
+                    ' Return _Export_Shape_Orte_Transponiert.NumWorkDone
 
-                Case clsEnums.eExportTypes.Shape_BatBase
-                    If _Export_Shape_BatBase Is Nothing = True Then Return 0
-                    Return _Export_Shape_BatBase.NumWorkDone
+                ' set aside: clsExport_Shape_BatBase not in the build: Case clsEnums.eExportTypes.Shape_BatBase
+                    ' If _Export_Shape_BatBase Is Nothing = True Then Return 0
+                    ' Return _Export_Shape_BatBase.NumWorkDone
 
-                Case clsEnums.eExportTypes.XML_BFN_Monitoring_Art
-                    If _Export_BFN_Monitoring_Arten Is Nothing = True Then Return 0
-                    Return _Export_BFN_Monitoring_Arten.NumWorkDone
+                ' set aside: clsExport_BFN_Monitoring_Arten not in the build: Case clsEnums.eExportTypes.XML_BFN_Monitoring_Art
+                    ' If _Export_BFN_Monitoring_Arten Is Nothing = True Then Return 0
+                    ' Return _Export_BFN_Monitoring_Arten.NumWorkDone
 
-                Case clsEnums.eExportTypes.XML_BFN_Monitoring_LRT
-                    If _Export_BFN_Monitoring_LRT Is Nothing = True Then Return 0
-                    Return _Export_BFN_Monitoring_LRT.NumWorkDone
+                ' set aside: clsExport_BFN_Monitoring_LRT not in the build: Case clsEnums.eExportTypes.XML_BFN_Monitoring_LRT
+                    ' If _Export_BFN_Monitoring_LRT Is Nothing = True Then Return 0
+                    ' Return _Export_BFN_Monitoring_LRT.NumWorkDone
 
-                Case clsEnums.eExportTypes.XML_BFN_Monitoring_Art_Bulk
-                    If _Export_BFN_Monitoring_Arten_Bulk Is Nothing = True Then Return 0
-                    Return _Export_BFN_Monitoring_Arten_Bulk.NumWorkDone
+                ' set aside: clsExport_BFN_Monitoring_Arten_Bulk not in the build: Case clsEnums.eExportTypes.XML_BFN_Monitoring_Art_Bulk
+                    ' If _Export_BFN_Monitoring_Arten_Bulk Is Nothing = True Then Return 0
+                    ' Return _Export_BFN_Monitoring_Arten_Bulk.NumWorkDone
 
-                Case clsEnums.eExportTypes.XML_BFN_Monitoring_LRT_Bulk
-                    If _Export_BFN_Monitoring_LRT_Bulk Is Nothing = True Then Return 0
-                    Return _Export_BFN_Monitoring_LRT_Bulk.NumWorkDone
+                ' set aside: clsExport_BFN_Monitoring_LRT_Bulk not in the build: Case clsEnums.eExportTypes.XML_BFN_Monitoring_LRT_Bulk
+                    ' If _Export_BFN_Monitoring_LRT_Bulk Is Nothing = True Then Return 0
+                    ' Return _Export_BFN_Monitoring_LRT_Bulk.NumWorkDone
 
                 Case clsEnums.eExportTypes.Mark_Batbase
                     If _Export_Mark_BatBase Is Nothing = True Then Return 0
@@ -118,53 +118,53 @@ Partial Public Class clsExport
 
                 ' BatMap takes its progress from the BatBase CSV exporter, not from an exporter of
                 ' its own.
-                Case clsEnums.eExportTypes.BatMap
-                    If _Export_CSV_BatBase Is Nothing = True Then Return 0
-                    Return _Export_CSV_BatBase.NumWorkDone
+                ' set aside: clsExport_CSV_BatBase not in the build: Case clsEnums.eExportTypes.BatMap
+                    ' If _Export_CSV_BatBase Is Nothing = True Then Return 0
+                    ' Return _Export_CSV_BatBase.NumWorkDone
 
                 Case clsEnums.eExportTypes.Shape_Verbreitungsgebiet
                     If _Export_Shape_Verbreitungsgebiet Is Nothing = True Then Return 0
                     Return _Export_Shape_Verbreitungsgebiet.NumWorkDone
 
-                Case clsEnums.eExportTypes.XML_Beobachtungen
-                    If _Export_XML_Beobachtungen Is Nothing = True Then Return 0
-                    Return _Export_XML_Beobachtungen.NumWorkDone
+                ' set aside: clsExport_XML_Beobachtungen not in the build: Case clsEnums.eExportTypes.XML_Beobachtungen
+                    ' If _Export_XML_Beobachtungen Is Nothing = True Then Return 0
+                    ' Return _Export_XML_Beobachtungen.NumWorkDone
 
-                Case clsEnums.eExportTypes.MultiBaseCS
+                Case clsEnums.eExportTypes.MBCS_MultiBaseCS
                     If _Export_MBCS_MultiBaseCS Is Nothing = True Then Return 0
                     Return 0
 
-                Case clsEnums.eExportTypes.MultiBaseCS_DONGov
-                    If _Export_MBCS_MultiBaseCS Is Nothing = True Then Return 0
-                    Return 0
+                ' set aside: eExportTypes declares no MultiBaseCS_DONGov (format of another version): Case clsEnums.eExportTypes.MultiBaseCS_DONGov
+                    ' If _Export_MBCS_MultiBaseCS Is Nothing = True Then Return 0
+                    ' Return 0
 
-                Case clsEnums.eExportTypes.MultiBaseCS_Water
-                    If _Export_MBCS_MultiBaseCS Is Nothing = True Then Return 0
-                    Return 0
+                ' set aside: eExportTypes declares no MultiBaseCS_Water (format of another version): Case clsEnums.eExportTypes.MultiBaseCS_Water
+                    ' If _Export_MBCS_MultiBaseCS Is Nothing = True Then Return 0
+                    ' Return 0
 
-                Case clsEnums.eExportTypes.MultiBaseCS_Fauna
-                    If _Export_MBCS_MultiBaseCS Is Nothing = True Then Return 0
-                    Return 0
+                ' set aside: eExportTypes declares no MultiBaseCS_Fauna (format of another version): Case clsEnums.eExportTypes.MultiBaseCS_Fauna
+                    ' If _Export_MBCS_MultiBaseCS Is Nothing = True Then Return 0
+                    ' Return 0
 
-                Case clsEnums.eExportTypes.XML_Habides_Plus
-                    If _Export_XML_Habides_Plus Is Nothing = True Then Return 0
-                    Return 0
+                ' set aside: clsExport_XML_Habides_Plus not in the build: Case clsEnums.eExportTypes.XML_Habides_Plus
+                    ' If _Export_XML_Habides_Plus Is Nothing = True Then Return 0
+                    ' Return 0
 
-                Case clsEnums.eExportTypes.Excel_Beobachtungen
-                    If _Export_Excel_Beobachtungen Is Nothing = True Then Return 0
-                    Return _Export_Excel_Beobachtungen.NumWorkDone
+                ' set aside: clsExport_Excel_Beobachtungen not in the build: Case clsEnums.eExportTypes.Excel_Beobachtungen
+                    ' If _Export_Excel_Beobachtungen Is Nothing = True Then Return 0
+                    ' Return _Export_Excel_Beobachtungen.NumWorkDone
 
-                Case clsEnums.eExportTypes.MDB_Beobachtungen
-                    If _Export_MDB_Beobachtungen Is Nothing = True Then Return 0
-                    Return _Export_MDB_Beobachtungen.NumWorkDone
+                ' set aside: clsExport_MDB_Beobachtungen not in the build: Case clsEnums.eExportTypes.MDB_Beobachtungen
+                    ' If _Export_MDB_Beobachtungen Is Nothing = True Then Return 0
+                    ' Return _Export_MDB_Beobachtungen.NumWorkDone
 
                 Case clsEnums.eExportTypes.MDB_BatBase
                     If _Export_MDB_BatBase Is Nothing = True Then Return 0
                     Return _Export_MDB_BatBase.NumWorkDone
 
-                Case clsEnums.eExportTypes.BirdBase
-                    If _Export_BirdBase Is Nothing = True Then Return 0
-                    Return _Export_BirdBase.NumWorkDone
+                ' set aside: clsExport_BirdBase not in the build: Case clsEnums.eExportTypes.BirdBase
+                    ' If _Export_BirdBase Is Nothing = True Then Return 0
+                    ' Return _Export_BirdBase.NumWorkDone
 
                 Case clsEnums.eExportTypes.REST_Naturgucker
                     If _Export_REST_Naturgucker Is Nothing = True Then Return 0
@@ -174,9 +174,9 @@ Partial Public Class clsExport
                     If _Export_REST_Coleoweb Is Nothing = True Then Return 0
                     Return _Export_REST_Coleoweb.NumWorkDone
 
-                Case clsEnums.eExportTypes.REST_Ornitho
-                    If _Export_REST_Ornitho Is Nothing = True Then Return 0
-                    Return _Export_REST_Ornitho.NumWorkDone
+                ' set aside: clsExport_REST_Ornitho not in the build: Case clsEnums.eExportTypes.REST_Ornitho
+                    ' If _Export_REST_Ornitho Is Nothing = True Then Return 0
+                    ' Return _Export_REST_Ornitho.NumWorkDone
 
                 Case clsEnums.eExportTypes.REST_InSax
                     If _Export_REST_InSax Is Nothing = True Then Return 0
@@ -186,15 +186,15 @@ Partial Public Class clsExport
                     If _Export_REST_Werbeo Is Nothing = True Then Return 0
                     Return _Export_REST_Werbeo.NumWorkDone
 
-                Case clsEnums.eExportTypes.REST_Batlas
-                    If _Export_REST_Batlas Is Nothing = True Then Return 0
-                    Return _Export_REST_Batlas.NumWorkDone
+                ' set aside: clsExport_REST_Batlas not in the build: Case clsEnums.eExportTypes.REST_Batlas
+                    ' If _Export_REST_Batlas Is Nothing = True Then Return 0
+                    ' Return _Export_REST_Batlas.NumWorkDone
 
-                Case clsEnums.eExportTypes.Cloud
+                Case clsEnums.eExportTypes.MBCS_Cloud
                     If _Export_Cloud Is Nothing = True Then Return 0
                     Return _Export_Cloud.NumWorkDone
 
-                Case clsEnums.eExportTypes.Insectis
+                Case clsEnums.eExportTypes.MDB_Insectis
                     If _Export_Insectis Is Nothing = True Then Return 0
                     Return _Export_Insectis.NumWorkDone
 
@@ -204,12 +204,12 @@ Partial Public Class clsExport
 
                 ' Both upload-file types read the single BFN monitoring shape exporter. If one of
                 ' them is changed, the other branch needs the same change.
-                Case clsEnums.eExportTypes.BFN_Monitoring_All_Uploaded_Files_As_ZIP
-                    If _Export_BFN_Monitoring_Shape Is Nothing = True Then Return 0
-                    Return _Export_BFN_Monitoring_Shape.NumWorkDone
-                Case clsEnums.eExportTypes.BFN_Monitoring_Last_Uploaded_Files
-                    If _Export_BFN_Monitoring_Shape Is Nothing = True Then Return 0
-                    Return _Export_BFN_Monitoring_Shape.NumWorkDone
+                ' set aside: clsExport_BFN_Monitoring_Shape not in the build: Case clsEnums.eExportTypes.BFN_Monitoring_All_Uploaded_Files_As_ZIP
+                    ' If _Export_BFN_Monitoring_Shape Is Nothing = True Then Return 0
+                    ' Return _Export_BFN_Monitoring_Shape.NumWorkDone
+                ' set aside: clsExport_BFN_Monitoring_Shape not in the build: Case clsEnums.eExportTypes.BFN_Monitoring_Last_Uploaded_Files
+                    ' If _Export_BFN_Monitoring_Shape Is Nothing = True Then Return 0
+                    ' Return _Export_BFN_Monitoring_Shape.NumWorkDone
 
                 ' Any export type without a branch here reports 0. This includes formats that have
                 ' a settings field above but no exporter branch. A new export type only shows
@@ -260,14 +260,14 @@ Partial Public Class clsExport
     ''' <summary>
     ''' Settings for the BFN monitoring shape export, whose exporter serves both upload-file types.
     ''' </summary>
-    Public Property Properties_Export_Shape_Monitoring() As clsExport_Shape_BFN_Monitoring_Properties
-        Get
-            Return _Properties_Export_Shape_Monitoring
-        End Get
-        Set(ByVal value As clsExport_Shape_BFN_Monitoring_Properties)
-            _Properties_Export_Shape_Monitoring = value
-        End Set
-    End Property
+    ' set aside: clsExport_Shape_BFN_Monitoring_Properties not in the build: Public Property Properties_Export_Shape_Monitoring() As clsExport_Shape_BFN_Monitoring_Properties
+        ' Get
+            ' Return _Properties_Export_Shape_Monitoring
+        ' End Get
+        ' Set(ByVal value As clsExport_Shape_BFN_Monitoring_Properties)
+            ' _Properties_Export_Shape_Monitoring = value
+        ' End Set
+    ' End Property
 
 
     Public Property Properties_Export_CSV_Wolf() As clsExport_CSV_Wolf_Properties
@@ -432,23 +432,23 @@ Partial Public Class clsExport
     ''' Settings for the Habides XML export. This file declares no exporter field for it and has no
     ''' NumWorkDone branch for it.
     ''' </summary>
-    Public Property Properties_Export_XML_Habides() As clsExport_XML_Habides_Properties
-        Get
-            Return _Properties_Export_XML_Habides
-        End Get
-        Set(ByVal value As clsExport_XML_Habides_Properties)
-            _Properties_Export_XML_Habides = value
-        End Set
-    End Property
+    ' set aside: clsExport_XML_Habides_Properties not in the build: Public Property Properties_Export_XML_Habides() As clsExport_XML_Habides_Properties
+        ' Get
+            ' Return _Properties_Export_XML_Habides
+        ' End Get
+        ' Set(ByVal value As clsExport_XML_Habides_Properties)
+            ' _Properties_Export_XML_Habides = value
+        ' End Set
+    ' End Property
 
-    Public Property Properties_Export_XML_Habides_Plus() As clsExport_XML_Habides_Plus_Properties
-        Get
-            Return _Properties_Export_XML_Habides_Plus
-        End Get
-        Set(ByVal value As clsExport_XML_Habides_Plus_Properties)
-            _Properties_Export_XML_Habides_Plus = value
-        End Set
-    End Property
+    ' set aside: clsExport_XML_Habides_Plus_Properties not in the build: Public Property Properties_Export_XML_Habides_Plus() As clsExport_XML_Habides_Plus_Properties
+        ' Get
+            ' Return _Properties_Export_XML_Habides_Plus
+        ' End Get
+        ' Set(ByVal value As clsExport_XML_Habides_Plus_Properties)
+            ' _Properties_Export_XML_Habides_Plus = value
+        ' End Set
+    ' End Property
 
     ''' <summary>
     ''' Settings for the MultiBaseCS export, whose exporter is shared by the MultiBaseCS, DONGov,
@@ -486,14 +486,14 @@ Partial Public Class clsExport
     End Property
 
 
-    Public Property Properties_Export_Shape_BatBase() As clsExport_Shape_BatBase_Properties
-        Get
-            Return _Properties_Export_Shape_BatBase
-        End Get
-        Set(ByVal value As clsExport_Shape_BatBase_Properties)
-            _Properties_Export_Shape_BatBase = value
-        End Set
-    End Property
+    ' set aside: clsExport_Shape_BatBase_Properties not in the build: Public Property Properties_Export_Shape_BatBase() As clsExport_Shape_BatBase_Properties
+        ' Get
+            ' Return _Properties_Export_Shape_BatBase
+        ' End Get
+        ' Set(ByVal value As clsExport_Shape_BatBase_Properties)
+            ' _Properties_Export_Shape_BatBase = value
+        ' End Set
+    ' End Property
 
     Public Property Properties_Export_Shape_Verbreitungsgebiet() As clsExport_Shape_Verbreitungsgebiet_Properties
         Get
@@ -559,23 +559,23 @@ Partial Public Class clsExport
     End Property
 
 
-    Public Property Properties_Export_Shape_Beobachtungen() As clsExport_Shape_Beobachtungen_Properties
-        Get
-            Return _Properties_Export_Shape_Beobachtungen
-        End Get
-        Set(ByVal value As clsExport_Shape_Beobachtungen_Properties)
-            _Properties_Export_Shape_Beobachtungen = value
-        End Set
-    End Property
+    ' set aside: clsExport_Shape_Beobachtungen_Properties not in the build: Public Property Properties_Export_Shape_Beobachtungen() As clsExport_Shape_Beobachtungen_Properties
+        ' Get
+            ' Return _Properties_Export_Shape_Beobachtungen
+        ' End Get
+        ' Set(ByVal value As clsExport_Shape_Beobachtungen_Properties)
+            ' _Properties_Export_Shape_Beobachtungen = value
+        ' End Set
+    ' End Property
 
-    Public Property Properties_Export_Shape_Raster() As clsExport_Shape_Raster_Properties
-        Get
-            Return _Properties_Export_Shape_Raster
-        End Get
-        Set(ByVal value As clsExport_Shape_Raster_Properties)
-            _Properties_Export_Shape_Raster = value
-        End Set
-    End Property
+    ' set aside: clsExport_Shape_Raster_Properties not in the build: Public Property Properties_Export_Shape_Raster() As clsExport_Shape_Raster_Properties
+        ' Get
+            ' Return _Properties_Export_Shape_Raster
+        ' End Get
+        ' Set(ByVal value As clsExport_Shape_Raster_Properties)
+            ' _Properties_Export_Shape_Raster = value
+        ' End Set
+    ' End Property
 
     Public Property Properties_Export_XML_Beobachtungen() As clsExport_XML_Beobachtungen_Properties
         Get
@@ -626,7 +626,7 @@ Partial Public Class clsExport
     ''' </summary>
     Public Sub Dispose()
         Select Case Type
-            Case clsEnums.eExportTypes.MultiBaseCS, clsEnums.eExportTypes.MultiBaseCS_DONGov
+            Case clsEnums.eExportTypes.MBCS_MultiBaseCS
                 If _Export_MBCS_MultiBaseCS Is Nothing = False Then
                     _Export_MBCS_MultiBaseCS?.Dispose()
                     ' Clearing the field makes a second Dispose call skip this block, so the
@@ -644,13 +644,13 @@ Partial Public Class clsExport
 
         ' A new form is created on every call, so each dialog shows the datasets as they are at
         ' that moment.
-        Dim mForm As New frmShowLogs
+        Dim mForm As New Standard.Components.Forms.DevEx.frmShowLogs
 
         With mForm
             .AppTitle = Application.Version.AppTitle
             ' ExportLogs selects the log view. ShowExportErrorsForm passes the same two datasets
             ' with ExportErrors instead.
-            .LogType = frmShowLogs.eLogType.ExportLogs
+            .LogType = Standard.Components.Forms.DevEx.frmShowLogs.eLogType.Export_Logs
             ' The summary dataset and the detail dataset are both handed over, and the form shows
             ' them according to LogType.
             .DatasetLogs = ExportStat_Dataset
@@ -687,33 +687,33 @@ Partial Public Class clsExport
         ' matching exporter must therefore already exist when this is called for one of those
         ' types. For any other type the Heading keeps the form's own default.
         Select Case Type
-            Case clsEnums.eExportTypes.XML_BFN_Monitoring_Art
-                If _Export_BFN_Monitoring_Arten.HasErrors = True Then
-                    ' With HasErrors set, the list is presented as a plain error log.
-                    mForm.Heading = "Fehlerprotokoll"
-                Else
-                    ' Without HasErrors, the items are presented as notes on the export rather
-                    ' than as errors.
-                    mForm.Heading = "Fehlerprotokoll (Hinweise zum Export)"
-                End If
-            Case clsEnums.eExportTypes.XML_BFN_Monitoring_LRT
-                If _Export_BFN_Monitoring_LRT.HasErrors = True Then
-                    mForm.Heading = "Fehlerprotokoll"
-                Else
-                    mForm.Heading = "Fehlerprotokoll (Hinweise zum Export)"
-                End If
-            Case clsEnums.eExportTypes.XML_BFN_Monitoring_Art_Bulk
-                If _Export_BFN_Monitoring_Arten_Bulk.HasErrors = True Then
-                    mForm.Heading = "Fehlerprotokoll"
-                Else
-                    mForm.Heading = "Fehlerprotokoll (Hinweise zum Export)"
-                End If
-            Case clsEnums.eExportTypes.XML_BFN_Monitoring_LRT_Bulk
-                If _Export_BFN_Monitoring_LRT_Bulk.HasErrors = True Then
-                    mForm.Heading = "Fehlerprotokoll"
-                Else
-                    mForm.Heading = "Fehlerprotokoll (Hinweise zum Export)"
-                End If
+            ' set aside: clsExport_BFN_Monitoring_Arten not in the build: Case clsEnums.eExportTypes.XML_BFN_Monitoring_Art
+                ' If _Export_BFN_Monitoring_Arten.HasErrors = True Then
+                    ' ' With HasErrors set, the list is presented as a plain error log.
+                    ' mForm.Heading = "Fehlerprotokoll"
+                ' Else
+                    ' ' Without HasErrors, the items are presented as notes on the export rather
+                    ' ' than as errors.
+                    ' mForm.Heading = "Fehlerprotokoll (Hinweise zum Export)"
+                ' End If
+            ' set aside: clsExport_BFN_Monitoring_LRT not in the build: Case clsEnums.eExportTypes.XML_BFN_Monitoring_LRT
+                ' If _Export_BFN_Monitoring_LRT.HasErrors = True Then
+                    ' mForm.Heading = "Fehlerprotokoll"
+                ' Else
+                    ' mForm.Heading = "Fehlerprotokoll (Hinweise zum Export)"
+                ' End If
+            ' set aside: clsExport_BFN_Monitoring_Arten_Bulk not in the build: Case clsEnums.eExportTypes.XML_BFN_Monitoring_Art_Bulk
+                ' If _Export_BFN_Monitoring_Arten_Bulk.HasErrors = True Then
+                    ' mForm.Heading = "Fehlerprotokoll"
+                ' Else
+                    ' mForm.Heading = "Fehlerprotokoll (Hinweise zum Export)"
+                ' End If
+            ' set aside: clsExport_BFN_Monitoring_LRT_Bulk not in the build: Case clsEnums.eExportTypes.XML_BFN_Monitoring_LRT_Bulk
+                ' If _Export_BFN_Monitoring_LRT_Bulk.HasErrors = True Then
+                    ' mForm.Heading = "Fehlerprotokoll"
+                ' Else
+                    ' mForm.Heading = "Fehlerprotokoll (Hinweise zum Export)"
+                ' End If
         End Select
 
         ' The dialog is shown only after the heading has been chosen. It is modal and owned by the
@@ -730,13 +730,13 @@ Partial Public Class clsExport
 
         ' This matches ShowExportLogsForm except for LogType, which selects the error view of the
         ' same datasets.
-        Dim mForm As New frmShowLogs
+        Dim mForm As New Standard.Components.Forms.DevEx.frmShowLogs
 
         With mForm
             .AppTitle = Application.Version.AppTitle
             ' ExportErrors makes the form show the error entries of the datasets instead of the
             ' general export log.
-            .LogType = frmShowLogs.eLogType.ExportErrors
+            .LogType = Standard.Components.Forms.DevEx.frmShowLogs.eLogType.Export_Errors
             .DatasetLogs = ExportStat_Dataset
             .DatasetDetails = ExportStatDetails_Dataset
             .IsShowGrid2Farbig = Application.Optionen.AppSettings.IsShowGrid2Farbig

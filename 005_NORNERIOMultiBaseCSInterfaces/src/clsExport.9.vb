@@ -40,7 +40,7 @@ Partial Public Class clsExport
 					.IsShowProgress = True
 					.IsShowResult = False
 
-					.SetWorkItemEnabled(BaseClasses.clsDataMaintenance.eWorkItems.ObservationSpecies_AutoRare, True)
+					' set aside: eWorkItems declares no ObservationSpecies_AutoRare: .SetWorkItemEnabled(BaseClasses.clsDataMaintenance.eWorkItems.ObservationSpecies_AutoRare, True)
 					.DoWork()
 				End With
 			End If
@@ -50,10 +50,9 @@ Partial Public Class clsExport
 			'-------------------------------------------------------------------
 			'-----------------------------------------------------------------------------------
 			Select Case _Type
-				Case BaseClasses.clsEnums.eExportTypes.klsTabellenexport
+				Case BaseClasses.clsEnums.eExportTypes.Table
 					'nothing
-				Case BaseClasses.clsEnums.eExportTypes.klsMBCS_MultiBaseCS_Online,
-					 BaseClasses.clsEnums.eExportTypes.klsMBCS_MultiBaseCS_Online_ET_Auto
+				Case BaseClasses.clsEnums.eExportTypes.MBCS_Online
 					' Only the two online-storage types are refused for an MBCS database.
 					' klsMBCS_MultiBaseCS_Online_ET is not checked here and goes on to the
 					' file-name check in the Case Else branch.
@@ -71,8 +70,8 @@ Partial Public Class clsExport
 							' The two ring subtypes write two files, so both
 							' FileName_Beringungen and FileName_Wiederfunde must be set. The
 							' other BirdBase subtypes need only _FileName.
-							Case BaseClasses.clsEnums.eExport_BirdBase_Type.Einzelort_Beringungen_SDF4_BirdBase_SDF,
-								 BaseClasses.clsEnums.eExport_BirdBase_Type.Einzelort_Beringungen_SDF4_BirdBase_SDF4
+							Case BaseClasses.clsEnums.eExport_BirdBase_Type.Beobachtungen_SDF,
+								 BaseClasses.clsEnums.eExport_BirdBase_Type.Beobachtungen_SDF_4
 								' Trim makes a name consisting only of spaces count as
 								' missing. A Nothing value throws here instead and ends in the
 								' wrapped exception of the Catch block.
@@ -100,7 +99,7 @@ Partial Public Class clsExport
 								End If
 						End Select
 					End With
-				Case BaseClasses.clsEnums.eExportTypes.klsMultiBaseCS_Cloud
+				Case BaseClasses.clsEnums.eExportTypes.MBCS_Cloud
 					With Properties_Export_Cloud
 						If .Username.Trim = "" Then
 							MessageBox.Show("Es wurde kein Benutzername festgelegt.",
@@ -238,7 +237,7 @@ Partial Public Class clsExport
 										MessageBoxIcon.Exclamation)
 						Return False
 					End If
-				Case BaseClasses.clsEnums.eExportTypes.klsXML_Monitoring_Art_Bulk
+				Case BaseClasses.clsEnums.eExportTypes.XML_BFN_Monitoring_Arten_Bulk
 					' The folder must already exist. A non-blank path to a folder that is not
 					' there fails with the same "no folder set" message, and no folder is
 					' created here.
@@ -249,7 +248,7 @@ Partial Public Class clsExport
 										MessageBoxIcon.Exclamation)
 						Return False
 					End If
-				Case BaseClasses.clsEnums.eExportTypes.klsXML_Monitoring_LRT_Bulk
+				Case BaseClasses.clsEnums.eExportTypes.XML_BFN_Monitoring_LRT_Bulk
 					If Not IO.Directory.Exists(Properties_Export_XML_Monitoring_LRT_Bulk.FolderPath) Then
 						MessageBox.Show("Es wurde kein Exportverzeichnis für die XML-Dateien festgelegt.",
 										_App.Version.AppTitle,
@@ -257,8 +256,8 @@ Partial Public Class clsExport
 										MessageBoxIcon.Exclamation)
 						Return False
 					End If
-				Case BaseClasses.clsEnums.eExportTypes.klsFFH_PDF,
-					 BaseClasses.clsEnums.eExportTypes.klsFFH_PDF_LRT
+				Case BaseClasses.clsEnums.eExportTypes.PDF_FFH_Arten,
+					 BaseClasses.clsEnums.eExportTypes.PDF_FFH_LRT
 					' Both PDF types read the same Properties_Export_FFH_PDF, so one folder
 					' setting serves both the Arten and the LRT runs.
 					If Not IO.Directory.Exists(Properties_Export_FFH_PDF.FolderPath) Then
@@ -281,7 +280,7 @@ Partial Public Class clsExport
 					End If
 			End Select
 			'------------------------------------------------------------------------------------
-			If Not WorkState = BaseClasses.clsEnums.eWorkState.Work_ready Then Return False
+			If Not WorkState = clsEnums.eExportState.NoWork Then Return False
 
 			' _Time_Ende is cleared so that it no longer holds a value from an earlier run.
 			_Time_Start = Now
@@ -293,12 +292,7 @@ Partial Public Class clsExport
 			Select Case _Type
 				' These types write to a folder or to online storage, so no old file at
 				' _FileName is removed for them.
-				Case BaseClasses.clsEnums.eExportTypes.klsMBCS_MultiBaseCS_Online,
-					 BaseClasses.clsEnums.eExportTypes.klsMBCS_MultiBaseCS_Online_ET_Auto,
-					 BaseClasses.clsEnums.eExportTypes.klsXML_Monitoring_Art_Bulk,
-					 BaseClasses.clsEnums.eExportTypes.klsXML_Monitoring_LRT_Bulk,
-					 BaseClasses.clsEnums.eExportTypes.klsFFH_PDF,
-					 BaseClasses.clsEnums.eExportTypes.klsFFH_PDF_LRT
+				Case BaseClasses.clsEnums.eExportTypes.MBCS_Online, BaseClasses.clsEnums.eExportTypes.XML_BFN_Monitoring_Arten_Bulk, BaseClasses.clsEnums.eExportTypes.XML_BFN_Monitoring_LRT_Bulk, BaseClasses.clsEnums.eExportTypes.PDF_FFH_Arten, BaseClasses.clsEnums.eExportTypes.PDF_FFH_LRT
 					'Hier wird normalerweise noch nichts gelöscht ...
 				Case Else
 					' Deletion is attempted only when a file already exists at _FileName. A
@@ -307,49 +301,39 @@ Partial Public Class clsExport
 						Select Case _Type
 							' An existing file of this type is kept. Its start log names a
 							' Geopackage layer.
-							Case BaseClasses.clsEnums.eExportTypes.klsSHP_Orte_und_Gebiete
+							Case BaseClasses.clsEnums.eExportTypes.Shape_Orte
 								'Hier wird normalerweise nichts gelöscht ...
-							Case BaseClasses.clsEnums.eExportTypes.REST_Naturgucker,
-								 BaseClasses.clsEnums.eExportTypes.REST_Coleoweb,
-								 BaseClasses.clsEnums.eExportTypes.REST_Ornitho,
-								 BaseClasses.clsEnums.eExportTypes.klsTabellenexport,
-								 BaseClasses.clsEnums.eExportTypes.REST_InSax,
-								 BaseClasses.clsEnums.eExportTypes.klsMultiBaseCS_Cloud,
-								 BaseClasses.clsEnums.eExportTypes.REST_Werbeo,
-								 BaseClasses.clsEnums.eExportTypes.klsSHP_Einzelort_NG,
-								 BaseClasses.clsEnums.eExportTypes.klsSHP_Orte_und_Gebiete_alt,
-								 BaseClasses.clsEnums.eExportTypes.REST_Batlas
+							Case BaseClasses.clsEnums.eExportTypes.REST_Naturgucker, BaseClasses.clsEnums.eExportTypes.REST_Coleoweb, BaseClasses.clsEnums.eExportTypes.REST_Ornitho, BaseClasses.clsEnums.eExportTypes.Table, BaseClasses.clsEnums.eExportTypes.REST_InSax, BaseClasses.clsEnums.eExportTypes.MBCS_Cloud, BaseClasses.clsEnums.eExportTypes.REST_Werbeo, BaseClasses.clsEnums.eExportTypes.REST_Batlas
 							' For the monitoring shape types, the old file is removed only
 							' when LayerName is blank. When a layer name is set, the existing
 							' file stays in place.
-							Case BaseClasses.clsEnums.eExportTypes.klsSHP_Permanent_BB_TSN,
-								 BaseClasses.clsEnums.eExportTypes.klsSHP_Permanent_BB_TLN
-								With Properties_Export_Shape_Monitoring
-									If .LayerName.Trim = "" Then
-										' A False result from the GIS helper shows a message
-										' and stops the export. A file that still exists after
-										' a True result also stops it, but without a message.
-										If Not NORNERIO.Standard.GIS.clsFunctions.DeleteShapeFile(_FileName) Then
-											MessageBox.Show("Die Exportdatei ist bereits vorhanden, konnte jedoch nicht gelöscht werden.",
-															_App.Version.AppTitle,
-															MessageBoxButtons.OK,
-															MessageBoxIcon.Exclamation)
+							' set aside: clsExport_Shape_BFN_Monitoring_Properties not in the build: Case BaseClasses.clsEnums.eExportTypes.klsSHP_Permanent_BB_TSN,
+								 ' BaseClasses.clsEnums.eExportTypes.klsSHP_Permanent_BB_TLN
+								' With Properties_Export_Shape_Monitoring
+									' If .LayerName.Trim = "" Then
+										' ' A False result from the GIS helper shows a message
+										' ' and stops the export. A file that still exists after
+										' ' a True result also stops it, but without a message.
+										' If Not NORNERIO.Standard.GIS.clsFunctions.DeleteShapeFile(_FileName) Then
+											' MessageBox.Show("Die Exportdatei ist bereits vorhanden, konnte jedoch nicht gelöscht werden.",
+															' _App.Version.AppTitle,
+															' MessageBoxButtons.OK,
+															' MessageBoxIcon.Exclamation)
 
-											_App.BusyEnd("Export")
-											Return False
-										End If
+											' _App.BusyEnd("Export")
+											' Return False
+										' End If
 
-										If IO.File.Exists(_FileName) Then
-											_App.BusyEnd("Export")
-											Return False
-										End If
-									End If
-								End With
-							Case BaseClasses.clsEnums.eExportTypes.klsSHP_Einzelort,
-								 BaseClasses.clsEnums.eExportTypes.klsSHP_Einzelort_Raster,
-								 BaseClasses.clsEnums.eExportTypes.klsSHP_Einzelort_BB_Transponiert,
-								 BaseClasses.clsEnums.eExportTypes.klsSHP_Einzelort_BB,
-								 BaseClasses.clsEnums.eExportTypes.klsSHP_Verbreitungsgebiet
+										' If IO.File.Exists(_FileName) Then
+											' _App.BusyEnd("Export")
+											' Return False
+										' End If
+									' End If
+								' End With
+							Case BaseClasses.clsEnums.eExportTypes.Shape_Raster,
+								 BaseClasses.clsEnums.eExportTypes.Shape_Orte_Transponiert,
+								 BaseClasses.clsEnums.eExportTypes.Shape_BatBase,
+								 BaseClasses.clsEnums.eExportTypes.Shape_Verbreitungsgebiet
 								' This uses the same GIS deletion and the same two failure
 								' checks as above, with no layer-name condition.
 								If Not NORNERIO.Standard.GIS.clsFunctions.DeleteShapeFile(_FileName) Then
@@ -366,7 +350,7 @@ Partial Public Class clsExport
 									_App.BusyEnd("Export")
 									Return False
 								End If
-							Case BaseClasses.clsEnums.eExportTypes.klsMDB_Beobachtung
+							Case BaseClasses.clsEnums.eExportTypes.MDB_Beobachtungen
 								' With IsAppendDatabase set, the existing Access file is kept.
 								' Otherwise it is deleted, like any other output file.
 								If Not Properties_Export_MDB_Beobachtungen.IsAppendDatabase Then
@@ -417,25 +401,25 @@ Partial Public Class clsExport
 			'------------------------------------------------------------------------------------
 			Select Case _Type
 				'------------------------------------------------------------------------
-				Case BaseClasses.clsEnums.eExportTypes.klsCSV_Darwin_Core_Archiv
+				Case BaseClasses.clsEnums.eExportTypes.DarwinCore
 					' The start is logged after the old file is removed but before the record
 					' is stored and the exporter runs. A start entry can therefore exist for
 					' an export that fails afterwards.
 					_App.AddLog(LogAction, "Export gestartet: Darwin Core-Archiv", "Exportdatei: " & _FileName, -1, -1)
 				'------------------------------------------------------------------------
-				Case BaseClasses.clsEnums.eExportTypes.klsExcel_FFH_Arten
+				Case BaseClasses.clsEnums.eExportTypes.Excel_FFH_Bewertungen_Arten
 					_App.AddLog(LogAction, "Export gestartet: FFH-Bewertungen (Arten)", "Exportdatei: " & _FileName, -1, -1)
 				'------------------------------------------------------------------------
-				Case BaseClasses.clsEnums.eExportTypes.klsExcel_FFH_LRT
+				Case BaseClasses.clsEnums.eExportTypes.Excel_FFH_Bewertungen_LRT
 					_App.AddLog(LogAction, "Export gestartet: FFH-Bewertungen (LRT)", "Exportdatei: " & _FileName, -1, -1)
 				'------------------------------------------------------------------------
 				Case BaseClasses.clsEnums.eExportTypes.CSV_Wolf
 					_App.AddLog(LogAction, "Export gestartet: DDBW-CSV-Datei (" & _Observations.Count & " Beobachtungen)", "Exportdatei: " & _FileName, -1, -1)
 				'------------------------------------------------------------------------
-				Case BaseClasses.clsEnums.eExportTypes.klsExcel_Beobachtung
+				Case BaseClasses.clsEnums.eExportTypes.Excel_Beobachtungen
 					_App.AddLog(LogAction, "Export gestartet: Excel-Datei (" & _Observations.Count & " Beobachtungen)", "Exportdatei: " & _FileName, -1, -1)
 				'------------------------------------------------------------------------
-				Case BaseClasses.clsEnums.eExportTypes.klsMDB_Beobachtung
+				Case BaseClasses.clsEnums.eExportTypes.MDB_Beobachtungen
 					_App.AddLog(LogAction, "Export gestartet: Access-Datenbank (" & _Observations.Count & " Beobachtungen)", "Exportdatei: " & _FileName, -1, -1)
 				'------------------------------------------------------------------------
 				Case BaseClasses.clsEnums.eExportTypes.Mark_BatBase
@@ -444,27 +428,27 @@ Partial Public Class clsExport
 				Case BaseClasses.clsEnums.eExportTypes.CSV_BatBase
 					_App.AddLog(LogAction, "Export gestartet: BatBase-CSV-Datei (" & _Observations.Count & " Beobachtungen)", "Exportdatei: " & _FileName, -1, -1)
 				'------------------------------------------------------------------------
-				Case BaseClasses.clsEnums.eExportTypes.klsMultiBaseCS_file
+				Case BaseClasses.clsEnums.eExportTypes.MBCS_MultiBaseCS
 					_App.AddLog(LogAction, "Export gestartet: MultiBaseCS-Datei", "Exportdatei: " & _FileName, -1, -1)
 				'------------------------------------------------------------------------
-				Case BaseClasses.clsEnums.eExportTypes.klsMBCS_MultiBaseCS_Online
+				Case BaseClasses.clsEnums.eExportTypes.MBCS_Online
 					' The online-storage runs log an empty detail because they have no output
 					' file.
 					_App.AddLog(LogAction, "Export gestartet: MultiBaseCS-Online-Speicher", "", -1, -1)
 				'------------------------------------------------------------------------
-				Case BaseClasses.clsEnums.eExportTypes.klsMBCS_MultiBaseCS_Online_ET
-					_App.AddLog(LogAction, "Export gestartet: MultiBaseCS-Datei", "Exportdatei: " & _FileName, -1, -1)
+				' set aside: eExportTypes declares no klsMBCS_MultiBaseCS_Online_ET (format of another version): Case BaseClasses.clsEnums.eExportTypes.klsMBCS_MultiBaseCS_Online_ET
+					' _App.AddLog(LogAction, "Export gestartet: MultiBaseCS-Datei", "Exportdatei: " & _FileName, -1, -1)
 				'------------------------------------------------------------------------
-				Case BaseClasses.clsEnums.eExportTypes.klsMBCS_MultiBaseCS_Online_ET_Auto
-					_App.AddLog(LogAction, "Export gestartet: MultiBaseCS-Online-Speicher", "", -1, -1)
+				' set aside: eExportTypes declares no klsMBCS_MultiBaseCS_Online_ET_Auto (format of another version): Case BaseClasses.clsEnums.eExportTypes.klsMBCS_MultiBaseCS_Online_ET_Auto
+					' _App.AddLog(LogAction, "Export gestartet: MultiBaseCS-Online-Speicher", "", -1, -1)
 				'------------------------------------------------------------------------
-				Case BaseClasses.clsEnums.eExportTypes.klsDocuments
+				Case BaseClasses.clsEnums.eExportTypes.MBFiles
 					_App.AddLog(LogAction, "Export gestartet: Bilder und Dokumente", "Exportdatei: " & _FileName, -1, -1)
 				'------------------------------------------------------------------------
-				Case BaseClasses.clsEnums.eExportTypes.klsBatBase
+				Case BaseClasses.clsEnums.eExportTypes.MDB_BatBase
 					_App.AddLog(LogAction, "Export gestartet: BatBase-Auswertungsdatenbank (" & _Observations.Count & " Beobachtungen)", "Exportdatei: " & _FileName, -1, -1)
 				'------------------------------------------------------------------------
-				Case BaseClasses.clsEnums.eExportTypes.klsINSECTIS
+				Case BaseClasses.clsEnums.eExportTypes.MDB_Insectis
 					Select Case _Properties_Export_Insectis.ExportType
 						Case clsEnums.eTypeInsectis.Insectis
 							_App.AddLog(LogAction, "Export gestartet: Insectis-Austauschformat (" & _Observations.Count & " Beobachtungen)", "Exportdatei: " & _FileName, -1, -1)
@@ -472,41 +456,41 @@ Partial Public Class clsExport
 							_App.AddLog(LogAction, "Export gestartet: Mykis-Austauschformat (" & _Observations.Count & " Beobachtungen)", "Exportdatei: " & _FileName, -1, -1)
 					End Select
 				'------------------------------------------------------------------------
-				Case BaseClasses.clsEnums.eExportTypes.klsSHP_Einzelort_BB
+				Case BaseClasses.clsEnums.eExportTypes.Shape_BatBase
 					_App.AddLog(LogAction, "Export gestartet: Shape-Datei (BatBase, " & _Observations.Count & " Beobachtungen)", "Exportdatei: " & _FileName, -1, -1)
 				'------------------------------------------------------------------------
-				Case BaseClasses.clsEnums.eExportTypes.klsSHP_Einzelort
-					_App.AddLog(LogAction, "Export gestartet: Shape-Datei (" & _Observations.Count & " Beobachtungen)", "Exportdatei: " & _FileName, -1, -1)
+				' set aside: eExportTypes declares no klsSHP_Einzelort (format of another version): Case BaseClasses.clsEnums.eExportTypes.klsSHP_Einzelort
+					' _App.AddLog(LogAction, "Export gestartet: Shape-Datei (" & _Observations.Count & " Beobachtungen)", "Exportdatei: " & _FileName, -1, -1)
 				'------------------------------------------------------------------------
-				Case BaseClasses.clsEnums.eExportTypes.klsSHP_Einzelort_NG
-					_App.AddLog(LogAction, "Export gestartet: Geopackage (" & _Observations.Count & " Beobachtungen)", "Exportdatei: " & _FileName & ", Layername: " & _Properties_Export_Shape_Beobachtungen.Geopackage_LayerName, -1, -1)
+				' set aside: clsExport_Shape_Beobachtungen_Properties not in the build: Case BaseClasses.clsEnums.eExportTypes.klsSHP_Einzelort_NG
+					' _App.AddLog(LogAction, "Export gestartet: Geopackage (" & _Observations.Count & " Beobachtungen)", "Exportdatei: " & _FileName & ", Layername: " & _Properties_Export_Shape_Beobachtungen.Geopackage_LayerName, -1, -1)
 				'------------------------------------------------------------------------
-				Case BaseClasses.clsEnums.eExportTypes.klsSHP_Orte_und_Gebiete
+				Case BaseClasses.clsEnums.eExportTypes.Shape_Orte
 					_App.AddLog(LogAction, "Export gestartet: Geopackage (Orte und Gebiete, " & _Places.Count & " Orte)", "Exportdatei: " & _FileName & ", Layername: " & _Properties_Export_Shape_Orte.Geopackage_LayerName, -1, -1)
 				'------------------------------------------------------------------------
-				Case BaseClasses.clsEnums.eExportTypes.klsSHP_Orte_und_Gebiete_alt
-					_App.AddLog(LogAction, "Export gestartet: Shape-Datei (Orte und Gebiete, " & _Places.Count & " Orte)", "Exportdatei: " & _FileName, -1, -1)
+				' set aside: eExportTypes declares no klsSHP_Orte_und_Gebiete_alt (format of another version): Case BaseClasses.clsEnums.eExportTypes.klsSHP_Orte_und_Gebiete_alt
+					' _App.AddLog(LogAction, "Export gestartet: Shape-Datei (Orte und Gebiete, " & _Places.Count & " Orte)", "Exportdatei: " & _FileName, -1, -1)
 				'------------------------------------------------------------------------
-				Case BaseClasses.clsEnums.eExportTypes.klsSHP_Einzelort_BB_Transponiert
+				Case BaseClasses.clsEnums.eExportTypes.Shape_Orte_Transponiert
 					_App.AddLog(LogAction, "Export gestartet: Shape-Datei (Orte und Gebiete, Transponiert, " & _Places.Count & " Orte)", "Exportdatei: " & _FileName, -1, -1)
 				'------------------------------------------------------------------------
-				Case BaseClasses.clsEnums.eExportTypes.klsSHP_Einzelort_Raster
+				Case BaseClasses.clsEnums.eExportTypes.Shape_Raster
 					_App.AddLog(LogAction, "Export gestartet: Shape-Datei (Raster, " & _Observations.Count & " Beobachtungen)", "Exportdatei: " & _FileName, -1, -1)
 				'------------------------------------------------------------------------
-				Case BaseClasses.clsEnums.eExportTypes.klsSHP_Verbreitungsgebiet
+				Case BaseClasses.clsEnums.eExportTypes.Shape_Verbreitungsgebiet
 					_App.AddLog(LogAction, "Export gestartet: Shape-Datei (Verbreitungsgebiet, " & _Observations.Count & " Beobachtungen)", "Exportdatei: " & _FileName, -1, -1)
 				'------------------------------------------------------------------------
-				Case BaseClasses.clsEnums.eExportTypes.klsXML_Beobachtung
+				Case BaseClasses.clsEnums.eExportTypes.XML_Beobachtungen
 					' sXMLType only feeds the log text. A subtype with no mapping is logged as
 					' "unbekannt".
 					Select Case _Properties_Export_XML_Beobachtungen.Export_Type
-						Case BaseClasses.clsEnums.eExport_XML_Beobachtungen_Type.Einzelort_GML
+						Case BaseClasses.clsEnums.eExport_XML_Beobachtungen_Type.GML
 							sXMLType = "GML"
-						Case BaseClasses.clsEnums.eExport_XML_Beobachtungen_Type.Einzelort_GPX
+						Case BaseClasses.clsEnums.eExport_XML_Beobachtungen_Type.GPX
 							sXMLType = "GPX"
-						Case BaseClasses.clsEnums.eExport_XML_Beobachtungen_Type.Einzelort_KML
+						Case BaseClasses.clsEnums.eExport_XML_Beobachtungen_Type.KML
 							sXMLType = "KML"
-						Case BaseClasses.clsEnums.eExport_XML_Beobachtungen_Type.Einzelort_XML_BB
+						Case BaseClasses.clsEnums.eExport_XML_Beobachtungen_Type.XML
 							sXMLType = "XML"
 						Case Else
 							sXMLType = "unbekannt"
@@ -514,75 +498,75 @@ Partial Public Class clsExport
 
 					_App.AddLog(LogAction, "Export gestartet: XML-Datei (" & sXMLType & ", " & _Observations.Count & " Beobachtungen)", "Exportdatei: " & _FileName, -1, -1)
 				'------------------------------------------------------------------------
-				Case BaseClasses.clsEnums.eExportTypes.klsMDB_BfN
-					_App.AddLog(LogAction, "Export gestartet: Excel-Datei (BFN, Verbreitungsdaten)", "Exportdatei: " & _FileName, -1, -1)
+				' set aside: eExportTypes declares no klsMDB_BfN (format of another version): Case BaseClasses.clsEnums.eExportTypes.klsMDB_BfN
+					' _App.AddLog(LogAction, "Export gestartet: Excel-Datei (BFN, Verbreitungsdaten)", "Exportdatei: " & _FileName, -1, -1)
 				'------------------------------------------------------------------------
-				Case BaseClasses.clsEnums.eExportTypes.klsXML_Monitoring_Art
+				Case BaseClasses.clsEnums.eExportTypes.XML_BFN_Monitoring_Arten
 					_App.AddLog(LogAction, "Export gestartet: XML-Datei (BFN, ID_Art: " & _Properties_Export_XML_Monitoring_Art.ID_Art & ")", "Exportdatei: " & _FileName, -1, -1)
 				'------------------------------------------------------------------------
-				Case BaseClasses.clsEnums.eExportTypes.klsXML_Monitoring_LRT
+				Case BaseClasses.clsEnums.eExportTypes.XML_BFN_Monitoring_LRT
 					_App.AddLog(LogAction, "Export gestartet: XML-Datei (BFN, ID_LRT: " & _Properties_Export_XML_Monitoring_LRT.ID_LRT & ")", "Exportdatei: " & _FileName, -1, -1)
 				'------------------------------------------------------------------------
-				Case BaseClasses.clsEnums.eExportTypes.klsXML_Monitoring_Art_Bulk
+				Case BaseClasses.clsEnums.eExportTypes.XML_BFN_Monitoring_Arten_Bulk
 					_App.AddLog(LogAction, "Export gestartet: XML-Datei (BFN, Arten, Bulk)", "Ausgabepfad: " & _Properties_Export_XML_Monitoring_Art_Bulk.FolderPath, -1, -1)
 				'------------------------------------------------------------------------
-				Case BaseClasses.clsEnums.eExportTypes.klsXML_Monitoring_LRT_Bulk
+				Case BaseClasses.clsEnums.eExportTypes.XML_BFN_Monitoring_LRT_Bulk
 					_App.AddLog(LogAction, "Export gestartet: XML-Datei (BFN, LRT, Bulk)", "Ausgabepfad: " & _Properties_Export_XML_Monitoring_LRT_Bulk.FolderPath, -1, -1)
 				'------------------------------------------------------------------------
-				Case BaseClasses.clsEnums.eExportTypes.klsFFH_PDF
+				Case BaseClasses.clsEnums.eExportTypes.PDF_FFH_Arten
 					_App.AddLog(LogAction, "Export gestartet: FFH-PDF-Dateien (Arten)", "Ausgabepfad: " & _Properties_Export_FFH_PDF.FolderPath, -1, -1)
 				'------------------------------------------------------------------------
-				Case BaseClasses.clsEnums.eExportTypes.klsFFH_PDF_LRT
+				Case BaseClasses.clsEnums.eExportTypes.PDF_FFH_LRT
 					_App.AddLog(LogAction, "Export gestartet: FFH-PDF-Dateien (LRT)", "Ausgabepfad: " & _Properties_Export_FFH_PDF.FolderPath, -1, -1)
 				'------------------------------------------------------------------------
-				Case BaseClasses.clsEnums.eExportTypes.klsSHP_Permanent_BB_TSN
-					_App.AddLog(LogAction, "Export gestartet: Shape-Datei (BFN, Arten)", "Exportdatei: " & _FileName, -1, -1)
+				' set aside: eExportTypes declares no klsSHP_Permanent_BB_TSN (format of another version): Case BaseClasses.clsEnums.eExportTypes.klsSHP_Permanent_BB_TSN
+					' _App.AddLog(LogAction, "Export gestartet: Shape-Datei (BFN, Arten)", "Exportdatei: " & _FileName, -1, -1)
 				'------------------------------------------------------------------------
-				Case BaseClasses.clsEnums.eExportTypes.klsSHP_Permanent_BB_TLN
-					_App.AddLog(LogAction, "Export gestartet: Shape-Datei (BFN, LRT)", "Exportdatei: " & _FileName, -1, -1)
+				' set aside: eExportTypes declares no klsSHP_Permanent_BB_TLN (format of another version): Case BaseClasses.clsEnums.eExportTypes.klsSHP_Permanent_BB_TLN
+					' _App.AddLog(LogAction, "Export gestartet: Shape-Datei (BFN, LRT)", "Exportdatei: " & _FileName, -1, -1)
 				'------------------------------------------------------------------------
-				Case BaseClasses.clsEnums.eExportTypes.klsFloraMV
+				Case BaseClasses.clsEnums.eExportTypes.XML_FloraMV
 					_App.AddLog(LogAction, "Export gestartet: XML-Datei (FloraMV, " & _Observations.Count & " Beobachtungen)", "Exportdatei: " & _FileName, -1, -1)
 				'------------------------------------------------------------------------
-				Case BaseClasses.clsEnums.eExportTypes.klsFlorWIN
+				Case BaseClasses.clsEnums.eExportTypes.XML_FlorWin
 					_App.AddLog(LogAction, "Export gestartet: XML-Datei (FlorWIN, " & _Observations.Count & " Beobachtungen)", "Exportdatei: " & _FileName, -1, -1)
 				'------------------------------------------------------------------------
-				Case BaseClasses.clsEnums.eExportTypes.klsHabides_Plus
+				Case BaseClasses.clsEnums.eExportTypes.XML_Habides_Plus
 					_App.AddLog(LogAction, "Export gestartet: XML-Datei (Habides-Plus, " & _Observations.Count & " Beobachtungen)", "Exportdatei: " & _FileName, -1, -1)
 				'------------------------------------------------------------------------
 				Case BaseClasses.clsEnums.eExportTypes.BirdBase
 					Select Case _Properties_Export_BirdBase.Export_Type
 						' Each ring subtype logs two entries, one per output file, and uses
 						' its own file names instead of _FileName.
-						Case BaseClasses.clsEnums.eExport_BirdBase_Type.Einzelort_Beringungen_SDF4_BirdBase_SDF
+						Case BaseClasses.clsEnums.eExport_BirdBase_Type.Beobachtungen_SDF
 							_App.AddLog(LogAction, "Export gestartet: BirdBase (Bewegungsdaten, Beringungen, SDF-Datei)", "Exportdatei: " & Properties_Export_BirdBase.FileName_Beringungen, -1, -1)
 							_App.AddLog(LogAction, "Export gestartet: BirdBase (Bewegungsdaten, Wiederfunde, SDF-Datei)", "Exportdatei: " & Properties_Export_BirdBase.FileName_Wiederfunde, -1, -1)
-						Case BaseClasses.clsEnums.eExport_BirdBase_Type.Einzelort_Beringungen_SDF4_BirdBase_SDF4
+						Case BaseClasses.clsEnums.eExport_BirdBase_Type.Beobachtungen_SDF_4
 							_App.AddLog(LogAction, "Export gestartet: BirdBase (Bewegungsdaten, Beringungen, SD4-Datei)", "Exportdatei: " & Properties_Export_BirdBase.FileName_Beringungen, -1, -1)
 							_App.AddLog(LogAction, "Export gestartet: BirdBase (Bewegungsdaten, Wiederfunde, SD4-Datei)", "Exportdatei: " & Properties_Export_BirdBase.FileName_Wiederfunde, -1, -1)
 						Case Else
 							' When no subtype matches, sXMLType keeps its initial empty value
 							' and the log text reads "BirdBase ()".
 							Select Case _Properties_Export_BirdBase.Export_Type
-								Case BaseClasses.clsEnums.eExport_BirdBase_Type.Einzelort_Punktdatei_DBF
+								Case BaseClasses.clsEnums.eExport_BirdBase_Type.Arten_DBF
 									sXMLType = "Arten, DBF-Datei"
-								Case BaseClasses.clsEnums.eExport_BirdBase_Type.Einzelort_Punktdatei_SDF
+								Case BaseClasses.clsEnums.eExport_BirdBase_Type.Arten_SDF
 									sXMLType = "Arten, SDF-Datei"
-								Case BaseClasses.clsEnums.eExport_BirdBase_Type.Kreis_Punktdatei_DBF
+								Case BaseClasses.clsEnums.eExport_BirdBase_Type.Kreise_DBF
 									sXMLType = "Kreise, DBF-Datei"
-								Case BaseClasses.clsEnums.eExport_BirdBase_Type.Kreis_Punktdatei_SDF
+								Case BaseClasses.clsEnums.eExport_BirdBase_Type.Kreise_SDF
 									sXMLType = "Kreise, SDF-Datei"
-								Case BaseClasses.clsEnums.eExport_BirdBase_Type.Referenzort_Punktdatei_DBF
+								Case BaseClasses.clsEnums.eExport_BirdBase_Type.Orte_DBF
 									sXMLType = "Referenzorte, DBF-Datei"
-								Case BaseClasses.clsEnums.eExport_BirdBase_Type.Referenzort_Punktdatei_SDF
+								Case BaseClasses.clsEnums.eExport_BirdBase_Type.Orte_SDF
 									sXMLType = "Referenzorte, SDF-Datei"
-								Case BaseClasses.clsEnums.eExport_BirdBase_Type.BirdBase_Euring2000plus_Format
+								Case BaseClasses.clsEnums.eExport_BirdBase_Type.Beobachtungen_EURING_2000_Plus
 									sXMLType = "Bewegungsdaten, Euring 2000+-Datei"
-								Case BaseClasses.clsEnums.eExport_BirdBase_Type.BirdBase_Bewegungsdaten_Excel
+								Case BaseClasses.clsEnums.eExport_BirdBase_Type.Beobachtungen_Excel_Wiederfunde_mit_Beringungsdaten
 									sXMLType = "Bewegungsdaten, Excel-Datei (Wiederfunde mit Beringungsdaten)"
-								Case BaseClasses.clsEnums.eExport_BirdBase_Type.Referenzort_Beobachtung_Land_Excel
+								Case BaseClasses.clsEnums.eExport_BirdBase_Type.Beobachtungen_Excel_mit_Bundesland
 									sXMLType = "Referenzorte, Excel-Datei (Beobachtungen mit Bundesland)"
-								Case BaseClasses.clsEnums.eExport_BirdBase_Type.Referenzort_Beobachtung_Familie_Excel
+								Case BaseClasses.clsEnums.eExport_BirdBase_Type.Beobachtungen_Excel_mit_Familienangaben
 									sXMLType = "Referenzorte, Excel-Datei (Beobachtungen mit Familienangaben)"
 							End Select
 
@@ -607,15 +591,15 @@ Partial Public Class clsExport
 				Case BaseClasses.clsEnums.eExportTypes.REST_Batlas
 					_App.AddLog(LogAction, "Export gestartet: Webservice, Batlas (" & _Observations.Count & " Beobachtungen)", "Benutzername: " & Properties_Export_REST_Batlas.Username, -1, -1)
 				'------------------------------------------------------------------------
-				Case BaseClasses.clsEnums.eExportTypes.klsMultiBaseCS_Cloud
+				Case BaseClasses.clsEnums.eExportTypes.MBCS_Cloud
 					_App.AddLog(LogAction, "Export gestartet: Webservice, MultiBaseCS-Cloud (" & _Observations.Count & " Beobachtungen)", "Benutzername: " & Properties_Export_Cloud.Username, -1, -1)
 				'------------------------------------------------------------------------
-				Case BaseClasses.clsEnums.eExportTypes.klsTabellenexport
+				Case BaseClasses.clsEnums.eExportTypes.Table
 					' Only the Korrekturliste table type writes a start log. Other table types
 					' start without a log entry.
 					Select Case _Properties_Export_Table.Table_Type
 						'------------------------------------------------------------------------
-						Case BaseClasses.clsEnums.eInterfaceTableType.klsKorrekturlisteNational
+						Case BaseClasses.clsEnums.eInterfaceTableType.KorrekturElemente
 							_App.AddLog(LogAction, "Export gestartet: Korrekturliste", "Beschreibung: " & Properties_Export_Table.Storage_Description, -1, -1)
 							'------------------------------------------------------------------------
 					End Select
@@ -624,34 +608,7 @@ Partial Public Class clsExport
 			'15.10.2011: für einige Exporte gibt's keine interne Ausgabe! die müssen
 			'            dann manuell gespeichert werden (Lageninformationen!)
 			Select Case _Type
-				Case BaseClasses.clsEnums.eExportTypes.klsDocuments,
-					 BaseClasses.clsEnums.eExportTypes.klsSHP_Einzelort_Raster,
-					 BaseClasses.clsEnums.eExportTypes.klsSHP_Orte_und_Gebiete,
-					 BaseClasses.clsEnums.eExportTypes.klsSHP_Einzelort_BB_Transponiert,
-					 BaseClasses.clsEnums.eExportTypes.klsXML_Monitoring_Art,
-					 BaseClasses.clsEnums.eExportTypes.klsSHP_Einzelort_BB,
-					 BaseClasses.clsEnums.eExportTypes.Mark_BatBase,
-					 BaseClasses.clsEnums.eExportTypes.klsSHP_Verbreitungsgebiet,
-					 BaseClasses.clsEnums.eExportTypes.klsBatBase,
-					 BaseClasses.clsEnums.eExportTypes.klsINSECTIS,
-					 BaseClasses.clsEnums.eExportTypes.klsHabides_Plus,
-					 BaseClasses.clsEnums.eExportTypes.MDB_Bundeslandvorkommen,
-					 BaseClasses.clsEnums.eExportTypes.klsTabellenexport,
-					 BaseClasses.clsEnums.eExportTypes.CSV_BatBase,
-					 BaseClasses.clsEnums.eExportTypes.klsXML_Monitoring_LRT,
-					 BaseClasses.clsEnums.eExportTypes.CSV_Wolf,
-					 BaseClasses.clsEnums.eExportTypes.klsCSV_KBS,
-					 BaseClasses.clsEnums.eExportTypes.klsCSV_KBS_FND,
-					 BaseClasses.clsEnums.eExportTypes.klsXML_Monitoring_Art_Bulk,
-					 BaseClasses.clsEnums.eExportTypes.klsXML_Monitoring_LRT_Bulk,
-					 BaseClasses.clsEnums.eExportTypes.klsMDB_BfN,
-					 BaseClasses.clsEnums.eExportTypes.klsSHP_Orte_und_Gebiete_alt,
-					 BaseClasses.clsEnums.eExportTypes.klsSHP_Permanent_BB_TSN,
-					 BaseClasses.clsEnums.eExportTypes.klsSHP_Permanent_BB_TLN,
-					 BaseClasses.clsEnums.eExportTypes.klsExcel_FFH_Arten,
-					 BaseClasses.clsEnums.eExportTypes.klsExcel_FFH_LRT,
-					 BaseClasses.clsEnums.eExportTypes.klsFFH_PDF,
-					 BaseClasses.clsEnums.eExportTypes.klsFFH_PDF_LRT
+				Case BaseClasses.clsEnums.eExportTypes.MBFiles, BaseClasses.clsEnums.eExportTypes.Shape_Raster, BaseClasses.clsEnums.eExportTypes.Shape_Orte, BaseClasses.clsEnums.eExportTypes.Shape_Orte_Transponiert, BaseClasses.clsEnums.eExportTypes.XML_BFN_Monitoring_Arten, BaseClasses.clsEnums.eExportTypes.Shape_BatBase, BaseClasses.clsEnums.eExportTypes.Mark_BatBase, BaseClasses.clsEnums.eExportTypes.Shape_Verbreitungsgebiet, BaseClasses.clsEnums.eExportTypes.MDB_BatBase, BaseClasses.clsEnums.eExportTypes.MDB_Insectis, BaseClasses.clsEnums.eExportTypes.XML_Habides_Plus, BaseClasses.clsEnums.eExportTypes.MDB_Bundeslandvorkommen, BaseClasses.clsEnums.eExportTypes.Table, BaseClasses.clsEnums.eExportTypes.CSV_BatBase, BaseClasses.clsEnums.eExportTypes.XML_BFN_Monitoring_LRT, BaseClasses.clsEnums.eExportTypes.CSV_Wolf, BaseClasses.clsEnums.eExportTypes.XML_BFN_Monitoring_Arten_Bulk, BaseClasses.clsEnums.eExportTypes.XML_BFN_Monitoring_LRT_Bulk, BaseClasses.clsEnums.eExportTypes.Excel_FFH_Bewertungen_Arten, BaseClasses.clsEnums.eExportTypes.Excel_FFH_Bewertungen_LRT, BaseClasses.clsEnums.eExportTypes.PDF_FFH_Arten, BaseClasses.clsEnums.eExportTypes.PDF_FFH_LRT
 					' For the types listed here no export record is stored, and _Export is set
 					' to Nothing below. Their exporters further down must therefore never read
 					' _Export.GUID_Export. Adding a type to this list whose branch reads it
@@ -661,10 +618,10 @@ Partial Public Class clsExport
 					Select Case _Properties_Export_BirdBase.Export_Type
 						' This range test depends on the numeric order of
 						' eExport_BirdBase_Type. Every member whose value lies between
-						' Einzelort_Punktdatei_SDF and Kreis_Punktdatei_DBF skips the export
+						' Arten_SDF to Kreise_DBF skips the export
 						' record. Reordering the enum, or inserting members into it, changes
 						' which BirdBase subtypes are recorded.
-						Case BaseClasses.clsEnums.eExport_BirdBase_Type.Einzelort_Punktdatei_SDF To BaseClasses.clsEnums.eExport_BirdBase_Type.Kreis_Punktdatei_DBF
+						Case BaseClasses.clsEnums.eExport_BirdBase_Type.Arten_SDF To BaseClasses.clsEnums.eExport_BirdBase_Type.Kreise_DBF
 							blnStart = False
 					End Select
 			End Select
@@ -686,8 +643,7 @@ Partial Public Class clsExport
 				Select Case _Type
 					' The online-storage types leave FileName unset on the record. All other
 					' recorded types store _FileName.
-					Case BaseClasses.clsEnums.eExportTypes.klsMBCS_MultiBaseCS_Online,
-						 BaseClasses.clsEnums.eExportTypes.klsMBCS_MultiBaseCS_Online_ET_Auto
+					Case BaseClasses.clsEnums.eExportTypes.MBCS_Online
 					Case Else
 						_Export.FileName = _FileName
 				End Select
@@ -706,10 +662,7 @@ Partial Public Class clsExport
 			End If
 			'-----------------------------------------------------------------------------------------
 			Select Case _Type
-				Case BaseClasses.clsEnums.eExportTypes.klsMultiBaseCS_file,
-					 BaseClasses.clsEnums.eExportTypes.klsMBCS_MultiBaseCS_Online,
-					 BaseClasses.clsEnums.eExportTypes.klsMBCS_MultiBaseCS_Online_ET,
-					 BaseClasses.clsEnums.eExportTypes.klsMBCS_MultiBaseCS_Online_ET_Auto
+				Case BaseClasses.clsEnums.eExportTypes.MBCS_MultiBaseCS, BaseClasses.clsEnums.eExportTypes.MBCS_Online
 					' Four MultiBaseCS types share one exporter. The file types pass
 					' _FileName, while the online types pass an empty name and switch the
 					' exporter to ONLINE.
@@ -725,11 +678,9 @@ Partial Public Class clsExport
 						.ShowProgress = _ShowProgress
 
 						Select Case _Type
-							Case BaseClasses.clsEnums.eExportTypes.klsMultiBaseCS_file,
-								 BaseClasses.clsEnums.eExportTypes.klsMBCS_MultiBaseCS_Online_ET
+							Case BaseClasses.clsEnums.eExportTypes.MBCS_MultiBaseCS
 								.FileName = _FileName
-							Case BaseClasses.clsEnums.eExportTypes.klsMBCS_MultiBaseCS_Online,
-								 BaseClasses.clsEnums.eExportTypes.klsMBCS_MultiBaseCS_Online_ET_Auto
+							Case BaseClasses.clsEnums.eExportTypes.MBCS_Online
 								.FileName = ""
 								.ExportType = clsExport_MBCS_MultiBaseCS.eExportType.ONLINE
 								' Online-storage exports are run with ExportReferences
@@ -748,7 +699,7 @@ Partial Public Class clsExport
 							Return .DoExport
 						End If
 					End With
-				Case BaseClasses.clsEnums.eExportTypes.klsCSV_Darwin_Core_Archiv
+				Case BaseClasses.clsEnums.eExportTypes.DarwinCore
 					_Export_DarwinCore = New clsExport_DarwinCore(_App)
 
 					With _Export_DarwinCore
@@ -766,7 +717,7 @@ Partial Public Class clsExport
 							Return .DoExport
 						End If
 					End With
-				Case BaseClasses.clsEnums.eExportTypes.klsTabellenexport
+				Case BaseClasses.clsEnums.eExportTypes.Table
 					_Export_Table = New clsExport_Table(_App)
 
 					With _Export_Table
@@ -781,70 +732,70 @@ Partial Public Class clsExport
 						End If
 					End With
 
-				Case BaseClasses.clsEnums.eExportTypes.klsExcel_FFH_Arten
-					_Export_FFH_Excel = New clsExport_FFH_Excel(_App)
+				' set aside: clsExport_FFH_Excel not in the build: Case BaseClasses.clsEnums.eExportTypes.klsExcel_FFH_Arten
+					' _Export_FFH_Excel = New clsExport_FFH_Excel(_App)
 
-					' Both FFH Excel types share _Properties_Export_FFH_Excel. IsExportArten
-					' must therefore be set on every run, and it keeps the last value once the
-					' call is over.
-					_Properties_Export_FFH_Excel.IsExportArten = True
+					' ' Both FFH Excel types share _Properties_Export_FFH_Excel. IsExportArten
+					' ' must therefore be set on every run, and it keeps the last value once the
+					' ' call is over.
+					' _Properties_Export_FFH_Excel.IsExportArten = True
 
-					With _Export_FFH_Excel
-						.FileName = _FileName
-						.Properties = _Properties_Export_FFH_Excel
+					' With _Export_FFH_Excel
+						' .FileName = _FileName
+						' .Properties = _Properties_Export_FFH_Excel
 
-						If Not .StartExport Then
-							_App.BusyEnd("Export")
-							Return False
-						Else
-							Return .DoExport
-						End If
-					End With
-				Case BaseClasses.clsEnums.eExportTypes.klsExcel_FFH_LRT
-					_Export_FFH_Excel = New clsExport_FFH_Excel(_App)
+						' If Not .StartExport Then
+							' _App.BusyEnd("Export")
+							' Return False
+						' Else
+							' Return .DoExport
+						' End If
+					' End With
+				' set aside: clsExport_FFH_Excel not in the build: Case BaseClasses.clsEnums.eExportTypes.klsExcel_FFH_LRT
+					' _Export_FFH_Excel = New clsExport_FFH_Excel(_App)
 
-					_Properties_Export_FFH_Excel.IsExportArten = False
+					' _Properties_Export_FFH_Excel.IsExportArten = False
 
-					With _Export_FFH_Excel
-						.FileName = _FileName
-						.Properties = _Properties_Export_FFH_Excel
+					' With _Export_FFH_Excel
+						' .FileName = _FileName
+						' .Properties = _Properties_Export_FFH_Excel
 
-						If Not .StartExport Then
-							_App.BusyEnd("Export")
-							Return False
-						Else
-							Return .DoExport
-						End If
-					End With
+						' If Not .StartExport Then
+							' _App.BusyEnd("Export")
+							' Return False
+						' Else
+							' Return .DoExport
+						' End If
+					' End With
 				' Both PDF types create the same exporter with the same properties. The export
 				' type itself is not passed on.
-				Case BaseClasses.clsEnums.eExportTypes.klsFFH_PDF
-					_Export_FFH_PDF = New clsExport_FFH_PDF(_App)
+				' set aside: clsExport_FFH_PDF not in the build: Case BaseClasses.clsEnums.eExportTypes.klsFFH_PDF
+					' _Export_FFH_PDF = New clsExport_FFH_PDF(_App)
 
-					With _Export_FFH_PDF
-						.Properties = _Properties_Export_FFH_PDF
+					' With _Export_FFH_PDF
+						' .Properties = _Properties_Export_FFH_PDF
 
-						If Not .StartExport Then
-							_App.BusyEnd("Export")
-							Return False
-						Else
-							Return .DoExport
-						End If
-					End With
+						' If Not .StartExport Then
+							' _App.BusyEnd("Export")
+							' Return False
+						' Else
+							' Return .DoExport
+						' End If
+					' End With
 
-				Case BaseClasses.clsEnums.eExportTypes.klsFFH_PDF_LRT
-					_Export_FFH_PDF = New clsExport_FFH_PDF(_App)
+				' set aside: clsExport_FFH_PDF not in the build: Case BaseClasses.clsEnums.eExportTypes.klsFFH_PDF_LRT
+					' _Export_FFH_PDF = New clsExport_FFH_PDF(_App)
 
-					With _Export_FFH_PDF
-						.Properties = _Properties_Export_FFH_PDF
+					' With _Export_FFH_PDF
+						' .Properties = _Properties_Export_FFH_PDF
 
-						If Not .StartExport Then
-							_App.BusyEnd("Export")
-							Return False
-						Else
-							Return .DoExport
-						End If
-					End With
+						' If Not .StartExport Then
+							' _App.BusyEnd("Export")
+							' Return False
+						' Else
+							' Return .DoExport
+						' End If
+					' End With
 
 				Case BaseClasses.clsEnums.eExportTypes.CSV_Wolf
 					_Export_CSV_Wolf = New clsExport_CSV_Wolf(_App)
@@ -863,68 +814,68 @@ Partial Public Class clsExport
 					End With
 				' Both KBS types use one exporter class, and only IsExportArten tells the two
 				' runs apart.
-				Case BaseClasses.clsEnums.eExportTypes.klsCSV_KBS
-					_Export_CSV_KBS = New clsExport_CSV_KBS(_App)
-					With _Export_CSV_KBS
-						.FileName = _FileName
-						.IsExportArten = True
-						.ShowProgress = _ShowProgress
-						If Not .StartExport Then
-							_App.BusyEnd("Export")
-							Return False
-						Else
-							Return .DoExport
-						End If
-					End With
-				Case BaseClasses.clsEnums.eExportTypes.klsCSV_KBS_FND
-					_Export_CSV_KBS = New clsExport_CSV_KBS(_App)
-					With _Export_CSV_KBS
-						.FileName = _FileName
-						.IsExportArten = False
-						.ShowProgress = _ShowProgress
-						If Not .StartExport Then
-							_App.BusyEnd("Export")
-							Return False
-						Else
-							Return .DoExport
-						End If
-					End With
-				Case BaseClasses.clsEnums.eExportTypes.klsXML_Beobachtung
-					_Export_XML_Beobachtungen = New clsExport_XML_Beobachtungen(_App)
-					With _Export_XML_Beobachtungen
-						.FileName = _FileName
-						.Properties = _Properties_Export_XML_Beobachtungen
-						.Observations = _Observations
-						.EPSG = _EPSG
-						.GUID_Export = _Export.GUID_Export
-						.ShowProgress = _ShowProgress
+				' set aside: eExportTypes declares no klsCSV_KBS (format of another version): Case BaseClasses.clsEnums.eExportTypes.klsCSV_KBS
+					' _Export_CSV_KBS = New clsExport_CSV_KBS(_App)
+					' With _Export_CSV_KBS
+						' .FileName = _FileName
+						' .IsExportArten = True
+						' .ShowProgress = _ShowProgress
+						' If Not .StartExport Then
+							' _App.BusyEnd("Export")
+							' Return False
+						' Else
+							' Return .DoExport
+						' End If
+					' End With
+				' set aside: eExportTypes declares no klsCSV_KBS_FND (format of another version): Case BaseClasses.clsEnums.eExportTypes.klsCSV_KBS_FND
+					' _Export_CSV_KBS = New clsExport_CSV_KBS(_App)
+					' With _Export_CSV_KBS
+						' .FileName = _FileName
+						' .IsExportArten = False
+						' .ShowProgress = _ShowProgress
+						' If Not .StartExport Then
+							' _App.BusyEnd("Export")
+							' Return False
+						' Else
+							' Return .DoExport
+						' End If
+					' End With
+				' set aside: clsExport_XML_Beobachtungen not in the build: Case BaseClasses.clsEnums.eExportTypes.klsXML_Beobachtung
+					' _Export_XML_Beobachtungen = New clsExport_XML_Beobachtungen(_App)
+					' With _Export_XML_Beobachtungen
+						' .FileName = _FileName
+						' .Properties = _Properties_Export_XML_Beobachtungen
+						' .Observations = _Observations
+						' .EPSG = _EPSG
+						' .GUID_Export = _Export.GUID_Export
+						' .ShowProgress = _ShowProgress
 
-						If Not .StartExport Then
-							_App.BusyEnd("Export")
-							Return False
-						Else
-							Return .DoExport
-						End If
-					End With
-				Case BaseClasses.clsEnums.eExportTypes.klsHabides_Plus
-					' Unlike every other exporter here, the Habides-Plus exporter is created
-					' only once and reused on later calls.
-					If _Export_XML_Habides_Plus Is Nothing Then
-						_Export_XML_Habides_Plus = New clsExport_XML_Habides_Plus(_App)
-					End If
+						' If Not .StartExport Then
+							' _App.BusyEnd("Export")
+							' Return False
+						' Else
+							' Return .DoExport
+						' End If
+					' End With
+				' set aside: clsExport_XML_Habides_Plus, clsExport_XML_Habides_Plus_Properties not in the build: Case BaseClasses.clsEnums.eExportTypes.klsHabides_Plus
+					' ' Unlike every other exporter here, the Habides-Plus exporter is created
+					' ' only once and reused on later calls.
+					' If _Export_XML_Habides_Plus Is Nothing Then
+						' _Export_XML_Habides_Plus = New clsExport_XML_Habides_Plus(_App)
+					' End If
 
-					With _Export_XML_Habides_Plus
-						.FileName = _FileName
-						.Properties = _Properties_Export_XML_Habides_Plus
+					' With _Export_XML_Habides_Plus
+						' .FileName = _FileName
+						' .Properties = _Properties_Export_XML_Habides_Plus
 
-						If Not .StartExport Then
-							_App.BusyEnd("Export")
-							Return False
-						Else
-							Return .DoExport
-						End If
-					End With
-				Case BaseClasses.clsEnums.eExportTypes.klsFlorWIN
+						' If Not .StartExport Then
+							' _App.BusyEnd("Export")
+							' Return False
+						' Else
+							' Return .DoExport
+						' End If
+					' End With
+				Case BaseClasses.clsEnums.eExportTypes.XML_FlorWin
 					_Export_FlorWin = New clsExport_FlorWin(_App)
 					With _Export_FlorWin
 						.Observations = _Observations
@@ -941,110 +892,110 @@ Partial Public Class clsExport
 							Return .DoExport
 						End If
 					End With
-				Case BaseClasses.clsEnums.eExportTypes.klsXML_Monitoring_Art
-					_Export_BFN_Monitoring_Arten = New clsExport_BFN_Monitoring_Arten(_App)
-					With _Export_BFN_Monitoring_Arten
-						.FileName = _FileName
-						.Places = _Places
-						.Properties = _Properties_Export_XML_Monitoring_Art
+				' set aside: clsExport_BFN_Monitoring_Arten not in the build: Case BaseClasses.clsEnums.eExportTypes.klsXML_Monitoring_Art
+					' _Export_BFN_Monitoring_Arten = New clsExport_BFN_Monitoring_Arten(_App)
+					' With _Export_BFN_Monitoring_Arten
+						' .FileName = _FileName
+						' .Places = _Places
+						' .Properties = _Properties_Export_XML_Monitoring_Art
 
-						If Not .StartExport Then
-							_App.BusyEnd("Export")
-							Return False
-						Else
-							Return .DoExport(True)
-						End If
+						' If Not .StartExport Then
+							' _App.BusyEnd("Export")
+							' Return False
+						' Else
+							' Return .DoExport(True)
+						' End If
 
-					End With
-				Case BaseClasses.clsEnums.eExportTypes.klsXML_Monitoring_LRT
-					_Export_BFN_Monitoring_LRT = New clsExport_BFN_Monitoring_LRT(_App)
-					With _Export_BFN_Monitoring_LRT
-						.FileName = _FileName
-						.Places = _Places
-						.Properties = _Properties_Export_XML_Monitoring_LRT
+					' End With
+				' set aside: clsExport_BFN_Monitoring_LRT not in the build: Case BaseClasses.clsEnums.eExportTypes.klsXML_Monitoring_LRT
+					' _Export_BFN_Monitoring_LRT = New clsExport_BFN_Monitoring_LRT(_App)
+					' With _Export_BFN_Monitoring_LRT
+						' .FileName = _FileName
+						' .Places = _Places
+						' .Properties = _Properties_Export_XML_Monitoring_LRT
 
-						If Not .StartExport Then
-							_App.BusyEnd("Export")
-							Return False
-						Else
-							Return .DoExport(True)
-						End If
-					End With
-				Case BaseClasses.clsEnums.eExportTypes.klsXML_Monitoring_Art_Bulk
-					_Export_BFN_Monitoring_Arten_Bulk = New clsExport_BFN_Monitoring_Arten_Bulk(_App)
-					With _Export_BFN_Monitoring_Arten_Bulk
-						.Properties = _Properties_Export_XML_Monitoring_Art_Bulk
+						' If Not .StartExport Then
+							' _App.BusyEnd("Export")
+							' Return False
+						' Else
+							' Return .DoExport(True)
+						' End If
+					' End With
+				' set aside: clsExport_BFN_Monitoring_Arten_Bulk not in the build: Case BaseClasses.clsEnums.eExportTypes.klsXML_Monitoring_Art_Bulk
+					' _Export_BFN_Monitoring_Arten_Bulk = New clsExport_BFN_Monitoring_Arten_Bulk(_App)
+					' With _Export_BFN_Monitoring_Arten_Bulk
+						' .Properties = _Properties_Export_XML_Monitoring_Art_Bulk
 
-						.ShowProgress = _ShowProgress
+						' .ShowProgress = _ShowProgress
 
-						If Not .StartExport Then
-							_App.BusyEnd("Export")
-							Return False
-						Else
-							Return .DoExport
-						End If
-					End With
-				Case BaseClasses.clsEnums.eExportTypes.klsXML_Monitoring_LRT_Bulk
-					_Export_BFN_Monitoring_LRT_Bulk = New clsExport_BFN_Monitoring_LRT_Bulk(_App)
-					With _Export_BFN_Monitoring_LRT_Bulk
-						.Properties = _Properties_Export_XML_Monitoring_LRT_Bulk
+						' If Not .StartExport Then
+							' _App.BusyEnd("Export")
+							' Return False
+						' Else
+							' Return .DoExport
+						' End If
+					' End With
+				' set aside: clsExport_BFN_Monitoring_LRT_Bulk not in the build: Case BaseClasses.clsEnums.eExportTypes.klsXML_Monitoring_LRT_Bulk
+					' _Export_BFN_Monitoring_LRT_Bulk = New clsExport_BFN_Monitoring_LRT_Bulk(_App)
+					' With _Export_BFN_Monitoring_LRT_Bulk
+						' .Properties = _Properties_Export_XML_Monitoring_LRT_Bulk
 
-						.ShowProgress = _ShowProgress
+						' .ShowProgress = _ShowProgress
 
-						If Not .StartExport Then
-							_App.BusyEnd("Export")
-							Return False
-						Else
-							Return .DoExport
-						End If
-					End With
+						' If Not .StartExport Then
+							' _App.BusyEnd("Export")
+							' Return False
+						' Else
+							' Return .DoExport
+						' End If
+					' End With
 				' TSN and TLN share one exporter and Properties_Export_Shape_Monitoring. The
 				' export type is not passed on.
-				Case BaseClasses.clsEnums.eExportTypes.klsSHP_Permanent_BB_TSN
-					_Export_BFN_Monitoring_Shape = New clsExport_BFN_Monitoring_Shape(_App)
-					With _Export_BFN_Monitoring_Shape
-						.FileName = _FileName
-						.Properties = _Properties_Export_Shape_Monitoring
-						.EPSG = _EPSG
+				' set aside: clsExport_BFN_Monitoring_Shape, clsExport_Shape_BFN_Monitoring_Properties not in the build: Case BaseClasses.clsEnums.eExportTypes.klsSHP_Permanent_BB_TSN
+					' _Export_BFN_Monitoring_Shape = New clsExport_BFN_Monitoring_Shape(_App)
+					' With _Export_BFN_Monitoring_Shape
+						' .FileName = _FileName
+						' .Properties = _Properties_Export_Shape_Monitoring
+						' .EPSG = _EPSG
 
-						If Not .StartExport Then
-							_App.BusyEnd("Export")
-							Return False
-						Else
-							Return .DoExport
-						End If
+						' If Not .StartExport Then
+							' _App.BusyEnd("Export")
+							' Return False
+						' Else
+							' Return .DoExport
+						' End If
 
-					End With
-				Case BaseClasses.clsEnums.eExportTypes.klsSHP_Permanent_BB_TLN
-					_Export_BFN_Monitoring_Shape = New clsExport_BFN_Monitoring_Shape(_App)
-					With _Export_BFN_Monitoring_Shape
-						.FileName = _FileName
-						.Properties = _Properties_Export_Shape_Monitoring
-						.EPSG = _EPSG
+					' End With
+				' set aside: clsExport_BFN_Monitoring_Shape, clsExport_Shape_BFN_Monitoring_Properties not in the build: Case BaseClasses.clsEnums.eExportTypes.klsSHP_Permanent_BB_TLN
+					' _Export_BFN_Monitoring_Shape = New clsExport_BFN_Monitoring_Shape(_App)
+					' With _Export_BFN_Monitoring_Shape
+						' .FileName = _FileName
+						' .Properties = _Properties_Export_Shape_Monitoring
+						' .EPSG = _EPSG
 
-						If Not .StartExport Then
-							_App.BusyEnd("Export")
-							Return False
-						Else
-							Return .DoExport
-						End If
-					End With
-				Case BaseClasses.clsEnums.eExportTypes.klsMDB_BfN
-					_Export_BFN_Monitoring_Arten_Verbreitung = New clsExport_BFN_Monitoring_Arten_Verbreitung(_App)
-					With _Export_BFN_Monitoring_Arten_Verbreitung
-						.Properties = _Properties_Export_Excel_BFN_Monitoring_Art_Verbreitung
-						.FileName = _FileName
-						.Observations = _Observations
+						' If Not .StartExport Then
+							' _App.BusyEnd("Export")
+							' Return False
+						' Else
+							' Return .DoExport
+						' End If
+					' End With
+				' set aside: clsExport_BFN_Monitoring_Arten_Verbreitung not in the build: Case BaseClasses.clsEnums.eExportTypes.klsMDB_BfN
+					' _Export_BFN_Monitoring_Arten_Verbreitung = New clsExport_BFN_Monitoring_Arten_Verbreitung(_App)
+					' With _Export_BFN_Monitoring_Arten_Verbreitung
+						' .Properties = _Properties_Export_Excel_BFN_Monitoring_Art_Verbreitung
+						' .FileName = _FileName
+						' .Observations = _Observations
 
-						If Not .StartExport Then
-							_App.BusyEnd("Export")
-							Return False
-						Else
-							Return .DoExport
-						End If
+						' If Not .StartExport Then
+							' _App.BusyEnd("Export")
+							' Return False
+						' Else
+							' Return .DoExport
+						' End If
 
-					End With
-				Case BaseClasses.clsEnums.eExportTypes.klsFloraMV
+					' End With
+				Case BaseClasses.clsEnums.eExportTypes.XML_FloraMV
 					_Export_FloraMV = New clsExport_FloraMV(_App)
 					With _Export_FloraMV
 						.Observations = _Observations
@@ -1059,84 +1010,84 @@ Partial Public Class clsExport
 							Return .DoExport
 						End If
 					End With
-				Case BaseClasses.clsEnums.eExportTypes.BirdBase
-					_Export_BirdBase = New clsExport_BirdBase(_App)
-					With _Export_BirdBase
-						.FileName = _FileName
-						.Properties = _Properties_Export_BirdBase
-						.ShowProgress = _ShowProgress
-						.Observations = _Observations
+				' set aside: clsExport_BirdBase not in the build: Case BaseClasses.clsEnums.eExportTypes.BirdBase
+					' _Export_BirdBase = New clsExport_BirdBase(_App)
+					' With _Export_BirdBase
+						' .FileName = _FileName
+						' .Properties = _Properties_Export_BirdBase
+						' .ShowProgress = _ShowProgress
+						' .Observations = _Observations
 
-						' BirdBase is the only branch that checks _Export for Nothing. Whether
-						' a record exists depends on the subtype range above, so some BirdBase
-						' runs have a GUID and others do not.
-						If _Export IsNot Nothing Then
-							.GUID_Export = _Export.GUID_Export
-						End If
+						' ' BirdBase is the only branch that checks _Export for Nothing. Whether
+						' ' a record exists depends on the subtype range above, so some BirdBase
+						' ' runs have a GUID and others do not.
+						' If _Export IsNot Nothing Then
+							' .GUID_Export = _Export.GUID_Export
+						' End If
 
-						If Not .StartExport Then
-							_App.BusyEnd("Export")
-							Return False
-						Else
-							Return .DoExport
-						End If
-					End With
+						' If Not .StartExport Then
+							' _App.BusyEnd("Export")
+							' Return False
+						' Else
+							' Return .DoExport
+						' End If
+					' End With
 
-				Case BaseClasses.clsEnums.eExportTypes.klsDocuments
-					_Export_MBFiles = New clsExport_MBFiles(_App)
-					With _Export_MBFiles
-						.GUID_Parents = _GUID_Parents
-						.FileName = _FileName
-						.ShowProgress = _ShowProgress
-						.Properties = _Properties_Export_MBFiles
+				' set aside: clsExport_MBFiles not in the build: Case BaseClasses.clsEnums.eExportTypes.klsDocuments
+					' _Export_MBFiles = New clsExport_MBFiles(_App)
+					' With _Export_MBFiles
+						' .GUID_Parents = _GUID_Parents
+						' .FileName = _FileName
+						' .ShowProgress = _ShowProgress
+						' .Properties = _Properties_Export_MBFiles
 
-						If Not .StartExport Then
-							_App.BusyEnd("Export")
-							Return False
-						Else
-							Return .DoExport
-						End If
+						' If Not .StartExport Then
+							' _App.BusyEnd("Export")
+							' Return False
+						' Else
+							' Return .DoExport
+						' End If
 
-					End With
+					' End With
 
-				Case BaseClasses.clsEnums.eExportTypes.klsExcel_Beobachtung
-					_Export_Excel_Beobachtungen = New clsExport_Excel_Beobachtungen(_App)
-					With _Export_Excel_Beobachtungen
-						.Observations = _Observations
-						.FileName = _FileName
-						.EPSG = _EPSG
-						.Properties = _Properties_Export_Excel_Beobachtungen
-						.ShowProgress = _ShowProgress
-						.GUID_Export = _Export.GUID_Export
+				' set aside: clsExport_Excel_Beobachtungen not in the build: Case BaseClasses.clsEnums.eExportTypes.klsExcel_Beobachtung
+					' _Export_Excel_Beobachtungen = New clsExport_Excel_Beobachtungen(_App)
+					' With _Export_Excel_Beobachtungen
+						' .Observations = _Observations
+						' .FileName = _FileName
+						' .EPSG = _EPSG
+						' .Properties = _Properties_Export_Excel_Beobachtungen
+						' .ShowProgress = _ShowProgress
+						' .GUID_Export = _Export.GUID_Export
 
-						If Not .StartExport Then
-							_App.BusyEnd("Export")
-							Return False
-						Else
-							' Only the Excel and shape observation exporters receive sError,
-							' so only they can fill it without an exception.
-							Return .DoExport(sError)
-						End If
+						' If Not .StartExport Then
+							' _App.BusyEnd("Export")
+							' Return False
+						' Else
+							' ' Only the Excel and shape observation exporters receive sError,
+							' ' so only they can fill it without an exception.
+							' Return .DoExport(sError)
+						' End If
 
-					End With
+					' End With
 
-				Case BaseClasses.clsEnums.eExportTypes.klsMDB_Beobachtung
-					_Export_MDB_Beobachtungen = New clsExport_MDB_Beobachtungen(_App)
-					With _Export_MDB_Beobachtungen
-						.Observations = _Observations
-						.FileName = _FileName
-						.Properties = _Properties_Export_MDB_Beobachtungen
-						.ShowProgress = _ShowProgress
-						.EPSG = _EPSG
-						.GUID_Export = _Export.GUID_Export
+				' set aside: clsExport_MDB_Beobachtungen not in the build: Case BaseClasses.clsEnums.eExportTypes.klsMDB_Beobachtung
+					' _Export_MDB_Beobachtungen = New clsExport_MDB_Beobachtungen(_App)
+					' With _Export_MDB_Beobachtungen
+						' .Observations = _Observations
+						' .FileName = _FileName
+						' .Properties = _Properties_Export_MDB_Beobachtungen
+						' .ShowProgress = _ShowProgress
+						' .EPSG = _EPSG
+						' .GUID_Export = _Export.GUID_Export
 
-						If Not .StartExport Then
-							_App.BusyEnd("Export")
-							Return False
-						Else
-							Return .DoExport
-						End If
-					End With
+						' If Not .StartExport Then
+							' _App.BusyEnd("Export")
+							' Return False
+						' Else
+							' Return .DoExport
+						' End If
+					' End With
 				Case BaseClasses.clsEnums.eExportTypes.MDB_Bundeslandvorkommen
 					_Export_MDB_Bundeslandvorkommen = New clsExport_MDB_Bundeslandvorkommen(_App)
 					With _Export_MDB_Bundeslandvorkommen
@@ -1153,90 +1104,90 @@ Partial Public Class clsExport
 					End With
 
 				' Point shape files and Geopackage observation exports share one exporter.
-				Case BaseClasses.clsEnums.eExportTypes.klsSHP_Einzelort, BaseClasses.clsEnums.eExportTypes.klsSHP_Einzelort_NG
-					_Export_Shape_Beobachtungen = New clsExport_Shape_Beobachtungen(_App)
-					With _Export_Shape_Beobachtungen
-						.Observations = _Observations
-						.FileName = _FileName
-						.Properties = _Properties_Export_Shape_Beobachtungen
-						.EPSG = _EPSG
-						.ShowProgress = _ShowProgress
-						.GUID_Export = _Export.GUID_Export
+				' set aside: clsExport_Shape_Beobachtungen, clsExport_Shape_Beobachtungen_Properties not in the build: Case BaseClasses.clsEnums.eExportTypes.klsSHP_Einzelort, BaseClasses.clsEnums.eExportTypes.klsSHP_Einzelort_NG
+					' _Export_Shape_Beobachtungen = New clsExport_Shape_Beobachtungen(_App)
+					' With _Export_Shape_Beobachtungen
+						' .Observations = _Observations
+						' .FileName = _FileName
+						' .Properties = _Properties_Export_Shape_Beobachtungen
+						' .EPSG = _EPSG
+						' .ShowProgress = _ShowProgress
+						' .GUID_Export = _Export.GUID_Export
 
-						If Not .StartExport Then
-							_App.BusyEnd("Export")
-							Return False
-						Else
-							Return .DoExport(sError)
-						End If
-					End With
+						' If Not .StartExport Then
+							' _App.BusyEnd("Export")
+							' Return False
+						' Else
+							' Return .DoExport(sError)
+						' End If
+					' End With
 				' The Geopackage and the older shape export of places share one exporter.
-				Case BaseClasses.clsEnums.eExportTypes.klsSHP_Orte_und_Gebiete,
-					 BaseClasses.clsEnums.eExportTypes.klsSHP_Orte_und_Gebiete_alt
-					_Export_Shape_Orte = New clsExport_Shape_Orte(_App)
-					With _Export_Shape_Orte
-						.Places = _Places
-						.FileName = _FileName
-						.Properties = _Properties_Export_Shape_Orte
-						.EPSG = _EPSG
-						.ShowProgress = _ShowProgress
+				' set aside: clsExport_Shape_Orte not in the build: Case BaseClasses.clsEnums.eExportTypes.klsSHP_Orte_und_Gebiete,
+					 ' BaseClasses.clsEnums.eExportTypes.klsSHP_Orte_und_Gebiete_alt
+					' _Export_Shape_Orte = New clsExport_Shape_Orte(_App)
+					' With _Export_Shape_Orte
+						' .Places = _Places
+						' .FileName = _FileName
+						' .Properties = _Properties_Export_Shape_Orte
+						' .EPSG = _EPSG
+						' .ShowProgress = _ShowProgress
 
-						If Not .StartExport Then
-							_App.BusyEnd("Export")
-							Return False
-						Else
-							Return .DoExport
-						End If
-					End With
+						' If Not .StartExport Then
+							' _App.BusyEnd("Export")
+							' Return False
+						' Else
+							' Return .DoExport
+						' End If
+					' End With
 
-				Case BaseClasses.clsEnums.eExportTypes.klsSHP_Einzelort_Raster
-					_Export_Shape_Raster = New clsExport_Shape_Raster(_App)
-					With _Export_Shape_Raster
-						.Observations = _Observations
-						.FileName = _FileName
-						.Properties = _Properties_Export_Shape_Raster
-						.EPSG = _EPSG
-						.ShowProgress = _ShowProgress
+				' set aside: clsExport_Shape_Raster, clsExport_Shape_Raster_Properties not in the build: Case BaseClasses.clsEnums.eExportTypes.klsSHP_Einzelort_Raster
+					' _Export_Shape_Raster = New clsExport_Shape_Raster(_App)
+					' With _Export_Shape_Raster
+						' .Observations = _Observations
+						' .FileName = _FileName
+						' .Properties = _Properties_Export_Shape_Raster
+						' .EPSG = _EPSG
+						' .ShowProgress = _ShowProgress
 
-						If Not .StartExport Then
-							_App.BusyEnd("Export")
-							Return False
-						Else
-							Return .DoExport
-						End If
-					End With
-				Case BaseClasses.clsEnums.eExportTypes.klsSHP_Einzelort_BB_Transponiert
-					_Export_Shape_Orte_Transponiert = New clsExport_Shape_Orte_Transponiert(_App)
-					With _Export_Shape_Orte_Transponiert
-						.FileName = _FileName
-						.Observations = _Observations
-						.Properties = _Properties_Export_Shape_Orte_Transponiert
-						.EPSG = _EPSG
-						.ShowProgress = _ShowProgress
+						' If Not .StartExport Then
+							' _App.BusyEnd("Export")
+							' Return False
+						' Else
+							' Return .DoExport
+						' End If
+					' End With
+				' set aside: clsExport_Shape_Orte_Transponiert not in the build: Case BaseClasses.clsEnums.eExportTypes.klsSHP_Einzelort_BB_Transponiert
+					' _Export_Shape_Orte_Transponiert = New clsExport_Shape_Orte_Transponiert(_App)
+					' With _Export_Shape_Orte_Transponiert
+						' .FileName = _FileName
+						' .Observations = _Observations
+						' .Properties = _Properties_Export_Shape_Orte_Transponiert
+						' .EPSG = _EPSG
+						' .ShowProgress = _ShowProgress
 
-						If Not .StartExport Then
-							_App.BusyEnd("Export")
-							Return False
-						Else
-							Return .DoExport
-						End If
-					End With
-				Case BaseClasses.clsEnums.eExportTypes.klsSHP_Einzelort_BB
-					_Export_Shape_BatBase = New clsExport_Shape_BatBase(_App)
-					With _Export_Shape_BatBase
-						.Observations = _Observations
-						.Properties = _Properties_Export_Shape_BatBase
-						.FileName = _FileName
-						.EPSG = _EPSG
-						.ShowProgress = _ShowProgress
+						' If Not .StartExport Then
+							' _App.BusyEnd("Export")
+							' Return False
+						' Else
+							' Return .DoExport
+						' End If
+					' End With
+				' set aside: clsExport_Shape_BatBase, clsExport_Shape_BatBase_Properties not in the build: Case BaseClasses.clsEnums.eExportTypes.klsSHP_Einzelort_BB
+					' _Export_Shape_BatBase = New clsExport_Shape_BatBase(_App)
+					' With _Export_Shape_BatBase
+						' .Observations = _Observations
+						' .Properties = _Properties_Export_Shape_BatBase
+						' .FileName = _FileName
+						' .EPSG = _EPSG
+						' .ShowProgress = _ShowProgress
 
-						If Not .StartExport Then
-							_App.BusyEnd("Export")
-							Return False
-						Else
-							Return .DoExport
-						End If
-					End With
+						' If Not .StartExport Then
+							' _App.BusyEnd("Export")
+							' Return False
+						' Else
+							' Return .DoExport
+						' End If
+					' End With
 
 				Case BaseClasses.clsEnums.eExportTypes.Mark_BatBase
 					_Export_Mark_BatBase = New clsExport_Mark_BatBase(_App)
@@ -1255,24 +1206,24 @@ Partial Public Class clsExport
 						End If
 					End With
 
-				Case BaseClasses.clsEnums.eExportTypes.CSV_BatBase
-					_Export_CSV_BatBase = New clsExport_CSV_BatBase(_App)
-					With _Export_CSV_BatBase
-						.Observations = _Observations
-						.Properties = _Properties_Export_CSV_BatBase
-						.FileName = _FileName
-						.EPSG = _EPSG
-						.ShowProgress = _ShowProgress
+				' set aside: clsExport_CSV_BatBase not in the build: Case BaseClasses.clsEnums.eExportTypes.CSV_BatBase
+					' _Export_CSV_BatBase = New clsExport_CSV_BatBase(_App)
+					' With _Export_CSV_BatBase
+						' .Observations = _Observations
+						' .Properties = _Properties_Export_CSV_BatBase
+						' .FileName = _FileName
+						' .EPSG = _EPSG
+						' .ShowProgress = _ShowProgress
 
-						If Not .StartExport Then
-							_App.BusyEnd("Export")
-							Return False
-						Else
-							Return .DoExport
-						End If
-					End With
+						' If Not .StartExport Then
+							' _App.BusyEnd("Export")
+							' Return False
+						' Else
+							' Return .DoExport
+						' End If
+					' End With
 
-				Case BaseClasses.clsEnums.eExportTypes.klsSHP_Verbreitungsgebiet
+				Case BaseClasses.clsEnums.eExportTypes.Shape_Verbreitungsgebiet
 					_Export_Shape_Verbreitungsgebiet = New clsExport_Shape_Verbreitungsgebiet(_App)
 					With _Export_Shape_Verbreitungsgebiet
 						.Observations = _Observations
@@ -1288,7 +1239,7 @@ Partial Public Class clsExport
 							Return .DoExport
 						End If
 					End With
-				Case BaseClasses.clsEnums.eExportTypes.klsBatBase
+				Case BaseClasses.clsEnums.eExportTypes.MDB_BatBase
 					_Export_MDB_BatBase = New clsExport_MDB_BatBase(_App)
 					With _Export_MDB_BatBase
 						.Observations = _Observations
@@ -1304,7 +1255,7 @@ Partial Public Class clsExport
 							Return .DoExport
 						End If
 					End With
-				Case BaseClasses.clsEnums.eExportTypes.klsMultiBaseCS_Cloud
+				Case BaseClasses.clsEnums.eExportTypes.MBCS_Cloud
 					_Export_Cloud = New clsExport_Cloud(_App)
 
 					With _Export_Cloud
@@ -1368,37 +1319,37 @@ Partial Public Class clsExport
 						End If
 
 					End With
-				Case BaseClasses.clsEnums.eExportTypes.REST_Batlas
-					_Export_REST_Batlas = New clsExport_REST_Batlas(_App)
-					With _Export_REST_Batlas
-						.Observations = _Observations
-						.GUID_Export = _Export.GUID_Export
-						.ShowProgress = _ShowProgress
-						.Properties = _Properties_Export_REST_Batlas
+				' set aside: clsExport_REST_Batlas not in the build: Case BaseClasses.clsEnums.eExportTypes.REST_Batlas
+					' _Export_REST_Batlas = New clsExport_REST_Batlas(_App)
+					' With _Export_REST_Batlas
+						' .Observations = _Observations
+						' .GUID_Export = _Export.GUID_Export
+						' .ShowProgress = _ShowProgress
+						' .Properties = _Properties_Export_REST_Batlas
 
-						If Not .StartExport Then
-							_App.BusyEnd("Export")
-							Return False
-						Else
-							Return .DoExport
-						End If
+						' If Not .StartExport Then
+							' _App.BusyEnd("Export")
+							' Return False
+						' Else
+							' Return .DoExport
+						' End If
 
-					End With
-				Case BaseClasses.clsEnums.eExportTypes.REST_Ornitho
-					_Export_REST_Ornitho = New clsExport_REST_Ornitho(_App)
-					With _Export_REST_Ornitho
-						.Observations = _Observations
-						.GUID_Export = _Export.GUID_Export
-						.ShowProgress = _ShowProgress
-						.Properties = _Properties_Export_REST_Ornitho
+					' End With
+				' set aside: clsExport_REST_Ornitho not in the build: Case BaseClasses.clsEnums.eExportTypes.REST_Ornitho
+					' _Export_REST_Ornitho = New clsExport_REST_Ornitho(_App)
+					' With _Export_REST_Ornitho
+						' .Observations = _Observations
+						' .GUID_Export = _Export.GUID_Export
+						' .ShowProgress = _ShowProgress
+						' .Properties = _Properties_Export_REST_Ornitho
 
-						If Not .StartExport Then
-							_App.BusyEnd("Export")
-							Return False
-						Else
-							Return .DoExport
-						End If
-					End With
+						' If Not .StartExport Then
+							' _App.BusyEnd("Export")
+							' Return False
+						' Else
+							' Return .DoExport
+						' End If
+					' End With
 				Case BaseClasses.clsEnums.eExportTypes.REST_Coleoweb
 					_Export_REST_Coleoweb = New clsExport_REST_Coleoweb(_App)
 					With _Export_REST_Coleoweb
@@ -1414,7 +1365,7 @@ Partial Public Class clsExport
 							Return .DoExport
 						End If
 					End With
-				Case BaseClasses.clsEnums.eExportTypes.klsINSECTIS
+				Case BaseClasses.clsEnums.eExportTypes.MDB_Insectis
 					_Export_Insectis = New clsExport_Insectis(_App)
 
 					With _Export_Insectis

@@ -10,7 +10,7 @@ Partial Public Class clsImport
 	''' returned, or Cancel if the run was canceled. Exceptions are rethrown wrapped in one
 	''' message.
 	''' </summary>
-	Public Function StartImport() As NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportResult
+	Public Function StartImport() As clsEnums.eImportResult
 		Dim objResult As clsEnums.eImportResult
 		Dim objFrmProgress As NORNERIO.Standard.Components.Forms.frmProgress = Nothing
 		Dim blnCreateImportDataset As Boolean = True
@@ -31,12 +31,12 @@ Partial Public Class clsImport
 			_IsDone = False
 
 			' The Finally block still ends the busy state for this early return.
-			If Me.Type = clsEnums.eImportTypes.None Then
+			If Me.Type = 0 Then
 				Return clsEnums.eImportResult.Cancel
 			End If
 
 			Select Case Me.Type
-				Case clsEnums.eImportTypes.REST_Ornitho, clsEnums.eImportTypes.XML_FlorWin, clsEnums.eImportTypes.Shape_Orte, clsEnums.eImportTypes.Images, clsEnums.eImportTypes.WinArt, clsEnums.eImportTypes.Insectis, clsEnums.eImportTypes.REST_Naturgucker, clsEnums.eImportTypes.REST_Ornitho, clsEnums.eImportTypes.FILE_Beobachtungen, clsEnums.eImportTypes.REST_InSax, clsEnums.eImportTypes.MBCS_Cloud, clsEnums.eImportTypes.REST_Werbeo, clsEnums.eImportTypes.XML_FFH_Monitoring, clsEnums.eImportTypes.FFH_Monitoring_MDB, clsEnums.eImportTypes.REST_Artenfinder, clsEnums.eImportTypes.Biofliege, clsEnums.eImportTypes.DarwinCore
+				Case clsEnums.eImportTypes.XML_Ornitho, clsEnums.eImportTypes.XML_FlorWin, clsEnums.eImportTypes.Shape_Orte, clsEnums.eImportTypes.Images, clsEnums.eImportTypes.WinArt, clsEnums.eImportTypes.Insectis, clsEnums.eImportTypes.REST_Naturgucker, clsEnums.eImportTypes.REST_Ornitho, clsEnums.eImportTypes.FILE_Beobachtungen, clsEnums.eImportTypes.REST_InSax, clsEnums.eImportTypes.MBCS_Cloud, clsEnums.eImportTypes.REST_Werbeo, clsEnums.eImportTypes.XML_FFH_Monitoring, clsEnums.eImportTypes.FFH_Monitoring_MDB, clsEnums.eImportTypes.REST_Artenfinder, clsEnums.eImportTypes.Biofliege, clsEnums.eImportTypes.DarwinCore
 					' Every type in this list needs a signed-in user GUID. Types not listed,
 					' such as the Excel, Access and MultiBaseCS imports, pass this point
 					' without the check.
@@ -65,10 +65,10 @@ Partial Public Class clsImport
 						Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer, NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
 							If Application.Optionen.UserManagementSettings.UseLogin Then
 								' The comparison relies on the order of the eUserGroup values:
-								' any group below Member is refused. The check runs only on
+								' any group below Erfasser_2 is refused. The check runs only on
 								' SQL Server and PostgreSQL with login enabled. On other DBMS,
 								' or without login, the update runs for every user.
-								If Application.User.UserGroup < clsEnums.eUserGroup.Member Then
+								If Application.User.UserGroup < clsEnums.eUserGroup.Erfasser_2 Then
 									MessageBox.Show("Sie besitzen keine Berechtigung für diesen Import.", Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 									Application.BusyEnd("Import")
 									Return clsEnums.eImportResult.Cancel
@@ -89,7 +89,7 @@ Partial Public Class clsImport
 			End Select
 
 			Select Case Me.Type
-				Case clsEnums.eImportTypes.MBCS_File
+				Case clsEnums.eImportTypes.MBCS_Online
 
 				Case clsEnums.eImportTypes.Tables
 
@@ -131,7 +131,7 @@ Partial Public Class clsImport
 						End If
 					End If
 
-				Case clsEnums.eImportTypes.MBCS_ORM
+				Case clsEnums.eImportTypes.MBCS_UDL
 					If Me._FileName.Trim() = "" Then
 						MessageBox.Show("Es wurde keine Importdatei angegeben.", Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 						Application.BusyEnd("Import")
@@ -289,25 +289,25 @@ Partial Public Class clsImport
 						Throw New Exception("Die Berechtigung für das Portal cloud.multibasecs.de konnte nicht geprüft werden.", ex)
 					End Try
 
-				Case clsEnums.eImportTypes.REST_Ornitho
-					If Properties_Import_Ornitho.EMailAdresse.Trim() = "" Then
-						MessageBox.Show("Es wurde keine E-Mail-Adresse angegeben.", Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-						Application.BusyEnd("Import")
-						Return clsEnums.eImportResult.Cancel
-					End If
+				' set aside: Properties_Import_Ornitho, clsREST_Ornitho not in the build: Case clsEnums.eImportTypes.REST_Ornitho
+					' If Properties_Import_Ornitho.EMailAdresse.Trim() = "" Then
+						' MessageBox.Show("Es wurde keine E-Mail-Adresse angegeben.", Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+						' Application.BusyEnd("Import")
+						' Return clsEnums.eImportResult.Cancel
+					' End If
 
-					If Properties_Import_Ornitho.Password.Trim() = "" Then
-						MessageBox.Show("Es wurde kein Kennwort angegeben.", Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-						Application.BusyEnd("Import")
-						Return clsEnums.eImportResult.Cancel
-					End If
+					' If Properties_Import_Ornitho.Password.Trim() = "" Then
+						' MessageBox.Show("Es wurde kein Kennwort angegeben.", Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+						' Application.BusyEnd("Import")
+						' Return clsEnums.eImportResult.Cancel
+					' End If
 
-					Dim objREST As New clsREST_Ornitho(Application)
-					If objREST.CheckLoginData(Properties_Import_Ornitho.EMailAdresse.Trim(), Properties_Import_Ornitho.Password.Trim()) = -1 Then
-						MessageBox.Show("Die angegebenen Anmeldeinformationen sind nicht korrekt.", Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-						Application.BusyEnd("Import")
-						Return clsEnums.eImportResult.Cancel
-					End If
+					' Dim objREST As New clsREST_Ornitho(Application)
+					' If objREST.CheckLoginData(Properties_Import_Ornitho.EMailAdresse.Trim(), Properties_Import_Ornitho.Password.Trim()) = -1 Then
+						' MessageBox.Show("Die angegebenen Anmeldeinformationen sind nicht korrekt.", Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+						' Application.BusyEnd("Import")
+						' Return clsEnums.eImportResult.Cancel
+					' End If
 
 				Case clsEnums.eImportTypes.XML_FFH_Monitoring
 					' Nothing and an empty array are tested separately so Length is never read
@@ -440,11 +440,11 @@ Partial Public Class clsImport
 
 			' A transaction is opened only when FailOnError or UseTransaction is set;
 			' otherwise the importer writes without one. Import_Start is tried only for the
-			' Import application type on SQL Server, PostgreSQL or Oracle. If it fails, the
+			' Server application type on SQL Server, PostgreSQL or Oracle. If it fails, the
 			' call cancels before the flag reset and before any import record is stored.
 			If FailOnError OrElse UseTransaction Then
 				Select Case Application.Version.AppType
-					Case clsEnums.eAppType.Import
+					Case clsEnums.eAppType.Server
 						Select Case Application.Database.DBMS
 							Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer, NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
 								If Application.Import_Start() = False Then
@@ -471,7 +471,7 @@ Partial Public Class clsImport
 			' Table skip the flag reset. When one of these runs, rows flagged by the previous
 			' import stay flagged.
 			Select Case Me.Type
-				Case clsEnums.eImportTypes.REST_Ornitho, clsEnums.eImportTypes.XML_FlorWin, clsEnums.eImportTypes.XML_FloraMV, clsEnums.eImportTypes.Excel_Beobachtungen, clsEnums.eImportTypes.FischartenKataster, clsEnums.eImportTypes.Excel_BatBase, clsEnums.eImportTypes.MBCS_File, clsEnums.eImportTypes.MBCS_File, clsEnums.eImportTypes.Images, clsEnums.eImportTypes.MDB_Beobachtungen, clsEnums.eImportTypes.WinArt, clsEnums.eImportTypes.Insectis, clsEnums.eImportTypes.MBCS_ORM, clsEnums.eImportTypes.REST_Naturgucker, clsEnums.eImportTypes.REST_Ornitho, clsEnums.eImportTypes.FILE_Beobachtungen, clsEnums.eImportTypes.REST_InSax, clsEnums.eImportTypes.MBCS_Cloud, clsEnums.eImportTypes.REST_Werbeo, clsEnums.eImportTypes.REST_Artenfinder, clsEnums.eImportTypes.Biofliege, clsEnums.eImportTypes.DarwinCore
+				Case clsEnums.eImportTypes.XML_Ornitho, clsEnums.eImportTypes.XML_FlorWin, clsEnums.eImportTypes.XML_FloraMV, clsEnums.eImportTypes.Excel_Beobachtungen, clsEnums.eImportTypes.FischartenKataster, clsEnums.eImportTypes.Excel_BatBase, clsEnums.eImportTypes.MBCS_File, clsEnums.eImportTypes.MBCS_Online, clsEnums.eImportTypes.Images, clsEnums.eImportTypes.MDB_Beobachtungen, clsEnums.eImportTypes.WinArt, clsEnums.eImportTypes.Insectis, clsEnums.eImportTypes.MBCS_UDL, clsEnums.eImportTypes.REST_Naturgucker, clsEnums.eImportTypes.REST_Ornitho, clsEnums.eImportTypes.FILE_Beobachtungen, clsEnums.eImportTypes.REST_InSax, clsEnums.eImportTypes.MBCS_Cloud, clsEnums.eImportTypes.REST_Werbeo, clsEnums.eImportTypes.REST_Artenfinder, clsEnums.eImportTypes.Biofliege, clsEnums.eImportTypes.DarwinCore
 					Select Case Application.Database.DBMS
 						Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer, NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
 							' The progress window is shown only on server databases. Elsewhere
@@ -589,10 +589,10 @@ Partial Public Class clsImport
 				Case clsEnums.eImportTypes.MBCS_File
 					Application.AddLog(LogAction, "Import gestartet: MultiBaseCS-Datei", "Importdatei: " & Me._FileName, -1, -1)
 
-				Case clsEnums.eImportTypes.MBCS_File
+				Case clsEnums.eImportTypes.MBCS_Online
 					Application.AddLog(LogAction, "Import gestartet: MultiBaseCS-Online-Speicher", "Speicher-ID: " & Properties_Import_MBCS_MultiBaseCS.MBCSStorage_ID_Storage, -1, -1)
 
-				Case clsEnums.eImportTypes.MBCS_ORM
+				Case clsEnums.eImportTypes.MBCS_UDL
 					Application.AddLog(LogAction, "Import gestartet: MultiBaseCS-Datenbank", "Importdatei: " & Me._FileName, -1, -1)
 
 				Case clsEnums.eImportTypes.MBFiles
@@ -611,7 +611,7 @@ Partial Public Class clsImport
 				Case clsEnums.eImportTypes.XML_FlorWin
 					Application.AddLog(LogAction, "Import gestartet: XML-Datei (FlorWIN)", "Importdatei: " & Me._FileName, -1, -1)
 
-				Case clsEnums.eImportTypes.REST_Ornitho
+				Case clsEnums.eImportTypes.XML_Ornitho
 					Application.AddLog(LogAction, "Import gestartet: XML-Datei (Ornitho.de)", "Importdatei: " & Me._FileName, -1, -1)
 
 				Case clsEnums.eImportTypes.XML_FFH_Monitoring
@@ -680,7 +680,7 @@ Partial Public Class clsImport
 				Case clsEnums.eImportTypes.Tables
 					' Only the Korrekturliste table type gets a start entry.
 					Select Case Properties_Import_Table.Table_Type
-						Case clsEnums.eInterfaceTableType.Table_Korrekturliste
+						Case clsEnums.eInterfaceTableType.KorrekturElemente
 							Application.AddLog(LogAction, "Import gestartet: Korrekturliste", "Speicher-ID: " & Properties_Import_Table.Storage_ID_Storage, -1, -1)
 					End Select
 
@@ -713,7 +713,7 @@ Partial Public Class clsImport
 				End With
 
 				Select Case Me.Type
-					Case clsEnums.eImportTypes.MBCS_File
+					Case clsEnums.eImportTypes.MBCS_Online
 						If Properties_Import_MBCS_MultiBaseCS.MBCSStorage_Bemerkung.Trim() <> "" Then
 							_Import.FileName = Properties_Import_MBCS_MultiBaseCS.MBCSStorage_ID_Storage & ", " & Properties_Import_MBCS_MultiBaseCS.MBCSStorage_Bemerkung.Trim()
 						Else
@@ -834,20 +834,20 @@ Partial Public Class clsImport
 						objResult = .StartImport()
 					End With
 
-				Case clsEnums.eImportTypes.Biofliege
-					Me._Import_Biofliege = New clsImport_Biofliege(Application)
-					With Me._Import_Biofliege
-						.Properties = Me.Properties_Import_Biofliege
-						.GUID_User = Application.User.GUID_User
+				' set aside: clsImport_Biofliege not in the build: Case clsEnums.eImportTypes.Biofliege
+					' Me._Import_Biofliege = New clsImport_Biofliege(Application)
+					' With Me._Import_Biofliege
+						' .Properties = Me.Properties_Import_Biofliege
+						' .GUID_User = Application.User.GUID_User
 
-						If Me._Import IsNot Nothing Then
-							.GUID_Import = Me._Import.GUID_Import
-						End If
+						' If Me._Import IsNot Nothing Then
+							' .GUID_Import = Me._Import.GUID_Import
+						' End If
 
-						.ShowProgress = Me.ShowProgress
+						' .ShowProgress = Me.ShowProgress
 
-						objResult = .StartImport()
-					End With
+						' objResult = .StartImport()
+					' End With
 
 				Case clsEnums.eImportTypes.FILE_Beobachtungen
 					Me._Import_File_Beobachtungen = New clsImport_File_Beobachtungen(Application)
@@ -864,61 +864,61 @@ Partial Public Class clsImport
 						objResult = .StartImport()
 					End With
 
-				Case clsEnums.eImportTypes.FFH_Monitoring_MDB
-					Me._Import_FFH_Monitoring_MDB = New clsImport_FFH_Monitoring_MDB(Application)
-					With Me._Import_FFH_Monitoring_MDB
-						.FileName = Me._FileName
-						.GUID_User = Application.User.GUID_User
+				' set aside: clsImport_FFH_Monitoring_MDB not in the build: Case clsEnums.eImportTypes.FFH_Monitoring_MDB
+					' Me._Import_FFH_Monitoring_MDB = New clsImport_FFH_Monitoring_MDB(Application)
+					' With Me._Import_FFH_Monitoring_MDB
+						' .FileName = Me._FileName
+						' .GUID_User = Application.User.GUID_User
 
-						If Me._Import IsNot Nothing Then
-							.GUID_Import = Me._Import.GUID_Import
-						End If
+						' If Me._Import IsNot Nothing Then
+							' .GUID_Import = Me._Import.GUID_Import
+						' End If
 
-						.ShowProgress = Me.ShowProgress
+						' .ShowProgress = Me.ShowProgress
 
-						objResult = .StartImport()
-					End With
+						' objResult = .StartImport()
+					' End With
 
-				Case clsEnums.eImportTypes.XML_FFH_Monitoring
-					Me._Import_FFH_Monitoring = New clsImport_FFH_Monitoring(Application)
-					With Me._Import_FFH_Monitoring
-						.FileNames = Me._FileNames
-						.GUID_User = Application.User.GUID_User
+				' set aside: clsImport_FFH_Monitoring not in the build: Case clsEnums.eImportTypes.XML_FFH_Monitoring
+					' Me._Import_FFH_Monitoring = New clsImport_FFH_Monitoring(Application)
+					' With Me._Import_FFH_Monitoring
+						' .FileNames = Me._FileNames
+						' .GUID_User = Application.User.GUID_User
 
-						If Me._Import IsNot Nothing Then
-							.GUID_Import = Me._Import.GUID_Import
-						End If
+						' If Me._Import IsNot Nothing Then
+							' .GUID_Import = Me._Import.GUID_Import
+						' End If
 
-						.ShowProgress = Me.ShowProgress
+						' .ShowProgress = Me.ShowProgress
 
-						objResult = .StartImport()
-					End With
+						' objResult = .StartImport()
+					' End With
 
-				Case clsEnums.eImportTypes.XML_FlorWin
-					Me._Import_FlorWin = New clsImport_FlorWin(Application)
-					With Me._Import_FlorWin
-						.FileName = Me._FileName
-						.OverwriteData = Me.OverwriteData
-						.GUID_User = Application.User.GUID_User
+				' set aside: clsImport_FlorWin not in the build: Case clsEnums.eImportTypes.XML_FlorWin
+					' Me._Import_FlorWin = New clsImport_FlorWin(Application)
+					' With Me._Import_FlorWin
+						' .FileName = Me._FileName
+						' .OverwriteData = Me.OverwriteData
+						' .GUID_User = Application.User.GUID_User
 
-						If Me._Import IsNot Nothing Then
-							.GUID_Import = Me._Import.GUID_Import
-						End If
+						' If Me._Import IsNot Nothing Then
+							' .GUID_Import = Me._Import.GUID_Import
+						' End If
 
-						.ShowProgress = Me.ShowProgress
+						' .ShowProgress = Me.ShowProgress
 
-						objResult = .StartImport()
-					End With
+						' objResult = .StartImport()
+					' End With
 
-				Case clsEnums.eImportTypes.MBFiles
-					Me._Import_MBFiles = New clsImport_MBFiles(Application)
-					With Me._Import_MBFiles
-						.FileName = Me._FileName
-						.OverwriteData = Me.OverwriteData
-						.ShowProgress = Me.ShowProgress
+				' set aside: clsImport_MBFiles not in the build: Case clsEnums.eImportTypes.MBFiles
+					' Me._Import_MBFiles = New clsImport_MBFiles(Application)
+					' With Me._Import_MBFiles
+						' .FileName = Me._FileName
+						' .OverwriteData = Me.OverwriteData
+						' .ShowProgress = Me.ShowProgress
 
-						objResult = .StartImport()
-					End With
+						' objResult = .StartImport()
+					' End With
 
 				Case clsEnums.eImportTypes.Shape_Orte
 					Me._Import_Shape_Orte = New clsImport_Shape_Orte(Application)
@@ -952,31 +952,31 @@ Partial Public Class clsImport
 						objResult = .StartImport()
 					End With
 
-				Case clsEnums.eImportTypes.Excel_Beobachtungen, clsEnums.eImportTypes.MDB_Beobachtungen
-					Me._Import_Excel_Beobachtungen = New clsImport_Excel_Beobachtungen(Application)
-					With Me._Import_Excel_Beobachtungen
-						' Excel and Access share one importer. ImportMode tells it which
-						' source to read and is set on the properties before they are handed
-						' over.
-						Select Case Me.Type
-							Case clsEnums.eImportTypes.Excel_Beobachtungen
-								Properties_Import_Excel_Beobachtungen.ImportMode = clsImport_Excel_Beobachtungen_Properties.eImportMode.Excel
-							Case clsEnums.eImportTypes.MDB_Beobachtungen
-								Properties_Import_Excel_Beobachtungen.ImportMode = clsImport_Excel_Beobachtungen_Properties.eImportMode.MDB
-						End Select
+				' set aside: clsImport_Excel_Beobachtungen not in the build: Case clsEnums.eImportTypes.Excel_Beobachtungen, clsEnums.eImportTypes.MDB_Beobachtungen
+					' Me._Import_Excel_Beobachtungen = New clsImport_Excel_Beobachtungen(Application)
+					' With Me._Import_Excel_Beobachtungen
+						' ' Excel and Access share one importer. ImportMode tells it which
+						' ' source to read and is set on the properties before they are handed
+						' ' over.
+						' Select Case Me.Type
+							' Case clsEnums.eImportTypes.Excel_Beobachtungen
+								' Properties_Import_Excel_Beobachtungen.ImportMode = clsImport_Excel_Beobachtungen_Properties.eImportMode.Excel
+							' Case clsEnums.eImportTypes.MDB_Beobachtungen
+								' Properties_Import_Excel_Beobachtungen.ImportMode = clsImport_Excel_Beobachtungen_Properties.eImportMode.MDB
+						' End Select
 
-						.FileName = Me._FileName
-						.GUID_User = Application.User.GUID_User
+						' .FileName = Me._FileName
+						' .GUID_User = Application.User.GUID_User
 
-						If Me._Import IsNot Nothing Then
-							.GUID_Import = Me._Import.GUID_Import
-						End If
+						' If Me._Import IsNot Nothing Then
+							' .GUID_Import = Me._Import.GUID_Import
+						' End If
 
-						.Properties = Me.Properties_Import_Excel_Beobachtungen
-						.ShowProgress = Me.ShowProgress
+						' .Properties = Me.Properties_Import_Excel_Beobachtungen
+						' .ShowProgress = Me.ShowProgress
 
-						objResult = .StartImport()
-					End With
+						' objResult = .StartImport()
+					' End With
 
 				Case clsEnums.eImportTypes.Excel_Orte
 					Me._Import_Excel_Orte = New clsImport_Excel_Orte(Application)
@@ -994,22 +994,22 @@ Partial Public Class clsImport
 						objResult = .StartImport()
 					End With
 
-				Case clsEnums.eImportTypes.FischartenKataster
-					Me._Import_FischartenKataster = New clsImport_FischartenKataster(Application)
-					With Me._Import_FischartenKataster
-						.GUID_User = Application.User.GUID_User
+				' set aside: clsImport_FischartenKataster not in the build: Case clsEnums.eImportTypes.FischartenKataster
+					' Me._Import_FischartenKataster = New clsImport_FischartenKataster(Application)
+					' With Me._Import_FischartenKataster
+						' .GUID_User = Application.User.GUID_User
 
-						If Me._Import IsNot Nothing Then
-							.GUID_Import = Me._Import.GUID_Import
-						End If
+						' If Me._Import IsNot Nothing Then
+							' .GUID_Import = Me._Import.GUID_Import
+						' End If
 
-						.FileName = Me._FileName
-						.Properties = Me.Properties_Import_FischartenKataster
-						.OverwriteData = Me.OverwriteData
-						.ShowProgress = Me.ShowProgress
+						' .FileName = Me._FileName
+						' .Properties = Me.Properties_Import_FischartenKataster
+						' .OverwriteData = Me.OverwriteData
+						' .ShowProgress = Me.ShowProgress
 
-						objResult = .StartImport()
-					End With
+						' objResult = .StartImport()
+					' End With
 
 				Case clsEnums.eImportTypes.Excel_BatBase
 					Me._Import_Excel_BatBase = New clsImport_Excel_BatBase(Application)
@@ -1027,79 +1027,79 @@ Partial Public Class clsImport
 						objResult = .StartImport()
 					End With
 
-				Case clsEnums.eImportTypes.MBCS_File, clsEnums.eImportTypes.MBCS_File, clsEnums.eImportTypes.MBCS_ORM
-					Me._Import_MBCS_MultiBaseCS = New clsImport_MBCS_MultiBaseCS(Application)
-					With Me._Import_MBCS_MultiBaseCS
-						.FileName = Me._FileName
-						.GUID_User = Application.User.GUID_User
+				' set aside: clsImport_MBCS_MultiBaseCS not in the build: Case clsEnums.eImportTypes.MBCS_File, clsEnums.eImportTypes.MBCS_Online, clsEnums.eImportTypes.MBCS_UDL
+					' Me._Import_MBCS_MultiBaseCS = New clsImport_MBCS_MultiBaseCS(Application)
+					' With Me._Import_MBCS_MultiBaseCS
+						' .FileName = Me._FileName
+						' .GUID_User = Application.User.GUID_User
 
-						If Me._Import IsNot Nothing Then
-							.GUID_Import = Me._Import.GUID_Import
-						End If
+						' If Me._Import IsNot Nothing Then
+							' .GUID_Import = Me._Import.GUID_Import
+						' End If
 
-						.ShowProgress = Me.ShowProgress
-						.Properties = Me.Properties_Import_MBCS_MultiBaseCS
+						' .ShowProgress = Me.ShowProgress
+						' .Properties = Me.Properties_Import_MBCS_MultiBaseCS
 
-						objResult = .StartImport()
-					End With
+						' objResult = .StartImport()
+					' End With
 
-				Case clsEnums.eImportTypes.Images
-					Me._Import_Images = New clsImport_Images(Application)
-					With Me._Import_Images
-						.GUID_User = Application.User.GUID_User
+				' set aside: clsImport_Images not in the build: Case clsEnums.eImportTypes.Images
+					' Me._Import_Images = New clsImport_Images(Application)
+					' With Me._Import_Images
+						' .GUID_User = Application.User.GUID_User
 
-						If Me._Import IsNot Nothing Then
-							.GUID_Import = Me._Import.GUID_Import
-						End If
+						' If Me._Import IsNot Nothing Then
+							' .GUID_Import = Me._Import.GUID_Import
+						' End If
 
-						.ShowProgress = Me.ShowProgress
-						.Properties = Me.Properties_Import_Images
+						' .ShowProgress = Me.ShowProgress
+						' .Properties = Me.Properties_Import_Images
 
-						objResult = .StartImport()
-					End With
+						' objResult = .StartImport()
+					' End With
 
-				Case clsEnums.eImportTypes.MBREF_Referenzlistenupdate
-					Me._Import_MBRef = New clsImport_MBRef_Referenzlistenupdate(Application)
-					With Me._Import_MBRef
-						' Same condition that opens the transaction for every other type,
-						' because no transaction was begun above for this type.
-						.UseTransaction = Me._UseTransaction OrElse Me.FailOnError
-						.FileName = Me._FileName
-						.ShowProgress = Me.ShowProgress
+				' set aside: clsImport_MBRef_Referenzlistenupdate not in the build: Case clsEnums.eImportTypes.MBREF_Referenzlistenupdate
+					' Me._Import_MBRef = New clsImport_MBRef_Referenzlistenupdate(Application)
+					' With Me._Import_MBRef
+						' ' Same condition that opens the transaction for every other type,
+						' ' because no transaction was begun above for this type.
+						' .UseTransaction = Me._UseTransaction OrElse Me.FailOnError
+						' .FileName = Me._FileName
+						' .ShowProgress = Me.ShowProgress
 
-						objResult = .StartImport()
-					End With
+						' objResult = .StartImport()
+					' End With
 
-				Case clsEnums.eImportTypes.WinArt
-					Me._Import_WinArt = New clsImport_WinArt(Application)
-					With Me._Import_WinArt
-						.GUID_User = Application.User.GUID_User
+				' set aside: clsImport_WinArt not in the build: Case clsEnums.eImportTypes.WinArt
+					' Me._Import_WinArt = New clsImport_WinArt(Application)
+					' With Me._Import_WinArt
+						' .GUID_User = Application.User.GUID_User
 
-						If Me._Import IsNot Nothing Then
-							.GUID_Import = Me._Import.GUID_Import
-						End If
+						' If Me._Import IsNot Nothing Then
+							' .GUID_Import = Me._Import.GUID_Import
+						' End If
 
-						.ShowProgress = Me.ShowProgress
-						.Properties = Me.Properties_Import_WinArt
+						' .ShowProgress = Me.ShowProgress
+						' .Properties = Me.Properties_Import_WinArt
 
-						objResult = .StartImport()
-					End With
+						' objResult = .StartImport()
+					' End With
 
-				Case clsEnums.eImportTypes.Insectis
-					Me._Import_Insectis = New clsImport_Insectis(Application)
-					With Me._Import_Insectis
-						.GUID_User = Application.User.GUID_User
+				' set aside: clsImport_Insectis not in the build: Case clsEnums.eImportTypes.Insectis
+					' Me._Import_Insectis = New clsImport_Insectis(Application)
+					' With Me._Import_Insectis
+						' .GUID_User = Application.User.GUID_User
 
-						If Me._Import IsNot Nothing Then
-							.GUID_Import = Me._Import.GUID_Import
-						End If
+						' If Me._Import IsNot Nothing Then
+							' .GUID_Import = Me._Import.GUID_Import
+						' End If
 
-						.ShowProgress = Me.ShowProgress
-						.FileName = Me._FileName
-						.Properties = Me.Properties_Import_Insectis
+						' .ShowProgress = Me.ShowProgress
+						' .FileName = Me._FileName
+						' .Properties = Me.Properties_Import_Insectis
 
-						objResult = .StartImport()
-					End With
+						' objResult = .StartImport()
+					' End With
 
 				Case clsEnums.eImportTypes.REST_Naturgucker
 					Me._Import_REST_Naturgucker = New clsImport_REST_Naturgucker(Application)
@@ -1117,21 +1117,21 @@ Partial Public Class clsImport
 						objResult = .StartImport()
 					End With
 
-				Case clsEnums.eImportTypes.REST_Artenfinder
-					Me._Import_REST_Artenfinder = New clsImport_REST_Artenfinder(Application)
-					With Me._Import_REST_Artenfinder
-						.GUID_User = Application.User.GUID_User
+				' set aside: clsImport_REST_Artenfinder not in the build: Case clsEnums.eImportTypes.REST_Artenfinder
+					' Me._Import_REST_Artenfinder = New clsImport_REST_Artenfinder(Application)
+					' With Me._Import_REST_Artenfinder
+						' .GUID_User = Application.User.GUID_User
 
-						If Me._Import IsNot Nothing Then
-							.GUID_Import = Me._Import.GUID_Import
-						End If
+						' If Me._Import IsNot Nothing Then
+							' .GUID_Import = Me._Import.GUID_Import
+						' End If
 
-						.ShowProgress = Me.ShowProgress
-						.Properties = Me.Properties_Import_Artenfinder
-						.OverwriteData = Me.OverwriteData
+						' .ShowProgress = Me.ShowProgress
+						' .Properties = Me.Properties_Import_Artenfinder
+						' .OverwriteData = Me.OverwriteData
 
-						objResult = .StartImport()
-					End With
+						' objResult = .StartImport()
+					' End With
 
 				Case clsEnums.eImportTypes.REST_Werbeo
 					Me._Import_REST_Werbeo = New clsImport_REST_Werbeo(Application)
@@ -1149,21 +1149,21 @@ Partial Public Class clsImport
 						objResult = .StartImport()
 					End With
 
-				Case clsEnums.eImportTypes.REST_InSax
-					Me._Import_REST_InSax = New clsImport_REST_InSax(Application)
-					With Me._Import_REST_InSax
-						.GUID_User = Application.User.GUID_User
+				' set aside: clsImport_REST_InSax not in the build: Case clsEnums.eImportTypes.REST_InSax
+					' Me._Import_REST_InSax = New clsImport_REST_InSax(Application)
+					' With Me._Import_REST_InSax
+						' .GUID_User = Application.User.GUID_User
 
-						If Me._Import IsNot Nothing Then
-							.GUID_Import = Me._Import.GUID_Import
-						End If
+						' If Me._Import IsNot Nothing Then
+							' .GUID_Import = Me._Import.GUID_Import
+						' End If
 
-						.ShowProgress = Me.ShowProgress
-						.Properties = Me.Properties_Import_InSax
-						.OverwriteData = Me.OverwriteData
+						' .ShowProgress = Me.ShowProgress
+						' .Properties = Me.Properties_Import_InSax
+						' .OverwriteData = Me.OverwriteData
 
-						objResult = .StartImport()
-					End With
+						' objResult = .StartImport()
+					' End With
 
 				Case clsEnums.eImportTypes.MBCS_Cloud
 					Me._Import_Cloud = New clsImport_Cloud(Application)
@@ -1181,47 +1181,47 @@ Partial Public Class clsImport
 						objResult = .StartImport()
 					End With
 
-				Case clsEnums.eImportTypes.REST_Ornitho
-					Me._Import_REST_Ornitho = New clsImport_REST_Ornitho(Application)
-					With Me._Import_REST_Ornitho
-						' Both Ornitho types use the same importer class; Modus selects web
-						' service or file.
-						.Modus = clsEnums.eImport_Ornitho_Modus.Survey
-						.GUID_User = Application.User.GUID_User
+				' set aside: clsImport_REST_Ornitho not in the build: Case clsEnums.eImportTypes.REST_Ornitho
+					' Me._Import_REST_Ornitho = New clsImport_REST_Ornitho(Application)
+					' With Me._Import_REST_Ornitho
+						' ' Both Ornitho types use the same importer class; Modus selects web
+						' ' service or file.
+						' .Modus = clsEnums.eImport_Ornitho_Modus.Webservice
+						' .GUID_User = Application.User.GUID_User
 
-						If Me._Import IsNot Nothing Then
-							.GUID_Import = Me._Import.GUID_Import
-						End If
+						' If Me._Import IsNot Nothing Then
+							' .GUID_Import = Me._Import.GUID_Import
+						' End If
 
-						.ShowProgress = Me.ShowProgress
-						.Properties = Me.Properties_Import_Ornitho
-						.FileName = ""
-						.OverwriteData = Me.OverwriteData
+						' .ShowProgress = Me.ShowProgress
+						' .Properties = Me.Properties_Import_Ornitho
+						' .FileName = ""
+						' .OverwriteData = Me.OverwriteData
 
-						objResult = .StartImport()
-					End With
+						' objResult = .StartImport()
+					' End With
 
-				Case clsEnums.eImportTypes.REST_Ornitho
-					Me._Import_REST_Ornitho = New clsImport_REST_Ornitho(Application)
-					With Me._Import_REST_Ornitho
-						.Modus = clsEnums.eImport_Ornitho_Modus.File
-						.GUID_User = Application.User.GUID_User
+				' set aside: clsImport_REST_Ornitho not in the build: Case clsEnums.eImportTypes.XML_Ornitho
+					' Me._Import_REST_Ornitho = New clsImport_REST_Ornitho(Application)
+					' With Me._Import_REST_Ornitho
+						' .Modus = clsEnums.eImport_Ornitho_Modus.XMLDatei
+						' .GUID_User = Application.User.GUID_User
 
-						If Me._Import IsNot Nothing Then
-							.GUID_Import = Me._Import.GUID_Import
-						End If
+						' If Me._Import IsNot Nothing Then
+							' .GUID_Import = Me._Import.GUID_Import
+						' End If
 
-						.ShowProgress = Me.ShowProgress
-						.Properties = Me.Properties_Import_Ornitho
-						' File mode is given an empty e-mail address and password together
-						' with the file name.
-						.Properties.EMailAdresse = ""
-						.Properties.Password = ""
-						.FileName = Me.FileName
-						.OverwriteData = Me.OverwriteData
+						' .ShowProgress = Me.ShowProgress
+						' .Properties = Me.Properties_Import_Ornitho
+						' ' File mode is given an empty e-mail address and password together
+						' ' with the file name.
+						' .Properties.EMailAdresse = ""
+						' .Properties.Password = ""
+						' .FileName = Me.FileName
+						' .OverwriteData = Me.OverwriteData
 
-						objResult = .StartImport()
-					End With
+						' objResult = .StartImport()
+					' End With
 
 				' Types without an importer end here with Cancel; objResult is assigned only
 				' by the cases above.
@@ -1253,13 +1253,13 @@ Partial Public Class clsImport
 				Me._Import_REST_Naturgucker.CloseProgress()
 			End If
 
-			If Me._Import_REST_Artenfinder IsNot Nothing Then
-				Me._Import_REST_Artenfinder.CloseProgress()
-			End If
+			' set aside: clsImport_REST_Artenfinder not in the build: If Me._Import_REST_Artenfinder IsNot Nothing Then
+				' Me._Import_REST_Artenfinder.CloseProgress()
+			' End If
 
-			If Me._Import_REST_InSax IsNot Nothing Then
-				Me._Import_REST_InSax.CloseProgress()
-			End If
+			' set aside: clsImport_REST_InSax not in the build: If Me._Import_REST_InSax IsNot Nothing Then
+				' Me._Import_REST_InSax.CloseProgress()
+			' End If
 
 			' Every failure reaches the caller as this exception, with the original exception
 			' as InnerException.

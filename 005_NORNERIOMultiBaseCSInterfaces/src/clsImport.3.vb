@@ -28,7 +28,7 @@ Partial Public Class clsImport
     ''' <summary>
     ''' Arbeitsschritte bei der Beendigung des Imports.
     ''' </summary>
-    Private Sub _Import_WorkDone() Handles _Import_FlorWin.WorkDone, _Import_FloraMV.WorkDone, _Import_MBFiles.WorkDone, _Import_WinArt.WorkDone, _Import_Shape_Orte.WorkDone, _Import_FFH_Monitoring.WorkDone, _Import_FFH_Monitoring_MDB.WorkDone, _Import_Excel_Beobachtungen.WorkDone, _Import_Excel_Orte.WorkDone, _Import_Shape_Orte_Transponiert.WorkDone, _Import_FischartenKataster.WorkDone, _Import_Excel_BatBase.WorkDone, _Import_Insectis.WorkDone, _Import_MBCS_MultiBaseCS.WorkDone, _Import_MBRef.WorkDone, _Import_Images.WorkDone, _Import_REST_Naturgucker.WorkDone, _Import_REST_Ornitho.WorkDone, _Import_Table.WorkDone, _Import_File_Beobachtungen.WorkDone, _Import_Cloud.WorkDone, _Import_REST_InSax.WorkDone, _Import_REST_Werbeo.WorkDone, _Import_REST_Artenfinder.WorkDone, _Import_Biofliege.WorkDone, _Import_DarwinCore.WorkDone
+    Private Sub _Import_WorkDone() Handles _Import_FloraMV.WorkDone, _Import_Shape_Orte.WorkDone, _Import_Excel_Orte.WorkDone, _Import_Shape_Orte_Transponiert.WorkDone, _Import_Excel_BatBase.WorkDone, _Import_REST_Naturgucker.WorkDone, _Import_Table.WorkDone, _Import_File_Beobachtungen.WorkDone, _Import_Cloud.WorkDone, _Import_REST_Werbeo.WorkDone, _Import_DarwinCore.WorkDone
 
         Dim _Zeit As Integer
         Dim _Zeit_Text As String = ""
@@ -186,17 +186,17 @@ Partial Public Class clsImport
                     Case eImportTypes.FischartenKataster
                         Application.AddLog(LogAction, _Action & ": " & "Fischartenkataster" & _Zeit_Text, "Importdatei: " & _FileName & ", " & NumWorkDone & " verarbeitet", -1, -1)
 
-                    Case eImportTypes.MBCS_File
-                        ' MultiBaseCS imports pass the inserted and updated observation counts
-                        ' as the last two arguments. All other types pass -1 for both and put
-                        ' NumWorkDone into the text.
-                        Application.AddLog(LogAction, _Action & ": " & "MultiBaseCS-Datei" & _Zeit_Text, "Importdatei: " & _FileName, _Import_MBCS_MultiBaseCS.Counter_Inserted(eTables.Observation), _Import_MBCS_MultiBaseCS.Counter_Updated(eTables.Observation))
+                    ' set aside: clsImport_MBCS_MultiBaseCS not in the build: Case eImportTypes.MBCS_File
+                        ' ' MultiBaseCS imports pass the inserted and updated observation counts
+                        ' ' as the last two arguments. All other types pass -1 for both and put
+                        ' ' NumWorkDone into the text.
+                        ' Application.AddLog(LogAction, _Action & ": " & "MultiBaseCS-Datei" & _Zeit_Text, "Importdatei: " & _FileName, _Import_MBCS_MultiBaseCS.Counter_Inserted(eTables.tblDaten), _Import_MBCS_MultiBaseCS.Counter_Updated(eTables.tblDaten))
 
-                    Case eImportTypes.MBCS_Online
-                        Application.AddLog(LogAction, _Action & ": " & "MultiBaseCS-Datenbank" & _Zeit_Text, "Importdatei: " & _FileName, _Import_MBCS_MultiBaseCS.Counter_Inserted(eTables.Observation), _Import_MBCS_MultiBaseCS.Counter_Updated(eTables.Observation))
+                    ' set aside: clsImport_MBCS_MultiBaseCS not in the build: Case eImportTypes.MBCS_UDL
+                        ' Application.AddLog(LogAction, _Action & ": " & "MultiBaseCS-Datenbank" & _Zeit_Text, "Importdatei: " & _FileName, _Import_MBCS_MultiBaseCS.Counter_Inserted(eTables.tblDaten), _Import_MBCS_MultiBaseCS.Counter_Updated(eTables.tblDaten))
 
-                    Case eImportTypes.MBCS_Online
-                        Application.AddLog(LogAction, _Action & ": " & "MultiBaseCS-Online-Speicher" & _Zeit_Text, "Speicher-ID: " & Properties_Import_MBCS_MultiBaseCS.MBCSStorage_ID_Storage, _Import_MBCS_MultiBaseCS.Counter_Inserted(eTables.Observation), _Import_MBCS_MultiBaseCS.Counter_Updated(eTables.Observation))
+                    ' set aside: clsImport_MBCS_MultiBaseCS not in the build: Case eImportTypes.MBCS_Online
+                        ' Application.AddLog(LogAction, _Action & ": " & "MultiBaseCS-Online-Speicher" & _Zeit_Text, "Speicher-ID: " & Properties_Import_MBCS_MultiBaseCS.MBCSStorage_ID_Storage, _Import_MBCS_MultiBaseCS.Counter_Inserted(eTables.tblDaten), _Import_MBCS_MultiBaseCS.Counter_Updated(eTables.tblDaten))
 
                     Case eImportTypes.Images
                         Application.AddLog(LogAction, _Action & ": " & "Bilder und Dokumente" & _Zeit_Text, "Importdatei: " & _FileName & ", " & NumWorkDone & " verarbeitet", -1, -1)
@@ -234,7 +234,7 @@ Partial Public Class clsImport
                     Case eImportTypes.MBCS_Cloud
                         ' For the cloud import, inserted and updated observations are added
                         ' together into one processed count.
-                        Application.AddLog(LogAction, _Action & ": " & "Webservice (cloud.example)" & _Zeit_Text, _Import_Cloud.Counter_Inserted(eTables.Observation) + _Import_Cloud.Counter_Updated(eTables.Observation) & " verarbeitet", -1, -1)
+                        Application.AddLog(LogAction, _Action & ": " & "Webservice (cloud.example)" & _Zeit_Text, _Import_Cloud.Counter_Inserted(eTables.tblDaten) + _Import_Cloud.Counter_Updated(eTables.tblDaten) & " verarbeitet", -1, -1)
 
                     Case eImportTypes.REST_Naturgucker
                         Application.AddLog(LogAction, _Action & ": " & "Webservice (naturgucker.de)" & _Zeit_Text, NumWorkDone & " verarbeitet", -1, -1)
@@ -270,7 +270,7 @@ Partial Public Class clsImport
                         ' Only Korrekturliste tables are logged; other table types write no
                         ' entry.
                         Select Case Properties_Import_Table.Table_Type
-                            Case eInterfaceTableType.Korrekturliste
+                            Case eInterfaceTableType.KorrekturElemente
                                 Application.AddLog(LogAction, _Action & ": " & "Korrekturliste" & _Zeit_Text, "Speicher-ID: " & Properties_Import_Table.Storage_ID_Storage & ", " & NumWorkDone & " verarbeitet", -1, -1)
                         End Select
 
@@ -287,10 +287,10 @@ Partial Public Class clsImport
 
             Select Case Type
 
-                Case eImportTypes.MBCS_Online
-                    ' ImportComplete is called only after a completed online-storage import,
-                    ' and only after its log entry has been written.
-                    If _Import_Done = True Then _Import_MBCS_MultiBaseCS.ImportComplete()
+                ' set aside: clsImport_MBCS_MultiBaseCS not in the build: Case eImportTypes.MBCS_Online
+                    ' ' ImportComplete is called only after a completed online-storage import,
+                    ' ' and only after its log entry has been written.
+                    ' If _Import_Done = True Then _Import_MBCS_MultiBaseCS.ImportComplete()
 
             End Select
 
@@ -299,7 +299,7 @@ Partial Public Class clsImport
                 ' The project list is refreshed for these types whether the import was
                 ' committed or rolled back.
                 Case eImportTypes.XML_Ornitho, eImportTypes.XML_FlorWin, eImportTypes.XML_FloraMV, eImportTypes.Excel_Beobachtungen, eImportTypes.MBCS_File, eImportTypes.MBCS_Online, eImportTypes.MDB_Beobachtungen, eImportTypes.WinArt, eImportTypes.Insectis, eImportTypes.MBCS_Online, eImportTypes.FILE_Beobachtungen, eImportTypes.MBCS_Cloud
-                    Application.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Projekte)
+                    Application.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Herkunft)
             End Select
 
             ' This is reached after a commit and after either rollback, so listeners get

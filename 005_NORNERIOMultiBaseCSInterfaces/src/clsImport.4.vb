@@ -57,24 +57,24 @@ Partial Public Class clsImport
 
 	''' <summary>
 	''' Maps the import type to the action written in the log. Every type not listed here,
-	''' including all online imports, is logged as ImportOrteUndGebiete.
+	''' including all online imports, is logged as eOtherImport.
 	''' </summary>
 	Private ReadOnly Property LogAction As BaseClasses.clsEnums.eAction
 		Get
 			Select Case Type
 				Case BaseClasses.clsEnums.eImportTypes.Excel_Orte,
 						BaseClasses.clsEnums.eImportTypes.Excel_Beobachtungen
-					Return BaseClasses.clsEnums.eAction.ImportExcel
+					Return BaseClasses.clsEnums.eAction.eExcelImport
 				Case BaseClasses.clsEnums.eImportTypes.Excel_BatBase
-					Return BaseClasses.clsEnums.eAction.ImportBatBase
+					Return BaseClasses.clsEnums.eAction.eExcelImportBatBase
 				Case BaseClasses.clsEnums.eImportTypes.MBCS_File,
 						BaseClasses.clsEnums.eImportTypes.MBCS_Online,
-						BaseClasses.clsEnums.eImportTypes.MBCS_File
-					Return BaseClasses.clsEnums.eAction.ImportMBCS
+						BaseClasses.clsEnums.eImportTypes.MBCS_UDL
+					Return BaseClasses.clsEnums.eAction.eDatenbankImport
 				Case BaseClasses.clsEnums.eImportTypes.MBREF_Referenzlistenupdate
-					Return BaseClasses.clsEnums.eAction.ImportReference
+					Return BaseClasses.clsEnums.eAction.eReferenzlistenUpdate
 				Case Else
-					Return BaseClasses.clsEnums.eAction.ImportOrteUndGebiete
+					Return BaseClasses.clsEnums.eAction.eOtherImport
 			End Select
 		End Get
 	End Property
@@ -106,7 +106,7 @@ Partial Public Class clsImport
 									BaseClasses.clsEnums.eImportTypes.Excel_Orte,
 									BaseClasses.clsEnums.eImportTypes.FischartenKataster,
 									BaseClasses.clsEnums.eImportTypes.MBCS_File,
-									BaseClasses.clsEnums.eImportTypes.MBCS_File,
+									BaseClasses.clsEnums.eImportTypes.MBCS_UDL,
 									BaseClasses.clsEnums.eImportTypes.MBCS_Online,
 									BaseClasses.clsEnums.eImportTypes.Images,
 									BaseClasses.clsEnums.eImportTypes.MDB_Beobachtungen,
@@ -180,31 +180,16 @@ Partial Public Class clsImport
 	''' cleanup and the log entry happen once per run, even if several events arrive. BusyEnd in
 	''' Finally still runs on every call.
 	''' </summary>
-	Private Sub _Import_WorkCanceled() Handles _Import_Images.WorkCanceled,
-																							_Import_FlorWin.WorkCanceled,
-																							_Import_MBFiles.WorkCanceled,
-																							_Import_Shape_Orte.WorkCanceled,
+	Private Sub _Import_WorkCanceled() Handles _Import_Shape_Orte.WorkCanceled,
 																							_Import_FloraMV.WorkCanceled,
-																							_Import_FFH_Monitoring.WorkCanceled,
-																							_Import_FFH_Monitoring_MDB.WorkCanceled,
-																							_Import_Excel_Beobachtungen.WorkCanceled,
 																							_Import_Excel_Orte.WorkCanceled,
 																							_Import_Shape_Orte_Transponiert.WorkCanceled,
-																							_Import_FischartenKataster.WorkCanceled,
 																							_Import_Excel_BatBase.WorkCanceled,
-																							_Import_MBCS_MultiBaseCS.WorkCanceled,
-																							_Import_MBRef.WorkCanceled,
-																							_Import_WinArt.WorkCanceled,
-																							_Import_Insectis.WorkCanceled,
 																							_Import_REST_Naturgucker.WorkCanceled,
-																							_Import_REST_Ornitho.WorkCanceled,
 																							_Import_Table.WorkCanceled,
 																							_Import_File_Beobachtungen.WorkCanceled,
-																							_Import_REST_InSax.WorkCanceled,
 																							_Import_Cloud.WorkCanceled,
 																							_Import_REST_Werbeo.WorkCanceled,
-																							_Import_REST_Artenfinder.WorkCanceled,
-																							_Import_Biofliege.WorkCanceled,
 																							_Import_DarwinCore.WorkCanceled
 
 		Dim DatenverlustString As String = ""
@@ -224,7 +209,7 @@ Partial Public Class clsImport
 			Dim fileExt As String
 
 			Select Case Type
-				Case BaseClasses.clsEnums.eImportTypes.MBCS_File, BaseClasses.clsEnums.eImportTypes.MBCS_File
+				Case BaseClasses.clsEnums.eImportTypes.MBCS_File, BaseClasses.clsEnums.eImportTypes.MBCS_UDL
 					' For these two types _FileName must be set, because Trim is called on the
 					' result of GetExtension.
 					fileExt = IO.Path.GetExtension(_FileName).Trim.ToLower
@@ -272,16 +257,16 @@ Partial Public Class clsImport
 					_Application.AddLog(LogAction, "Import abgebrochen: Excel-Datei (Orte und Gebiete)" & DatenverlustString, "Importdatei: " & _FileName & ", " & NumWorkDone & " verarbeitet", -1, -1)
 				Case BaseClasses.clsEnums.eImportTypes.FischartenKataster
 					_Application.AddLog(LogAction, "Import abgebrochen: Fischartenkataster" & DatenverlustString, "Importdatei: " & _FileName & ", " & NumWorkDone & " verarbeitet", -1, -1)
-				Case BaseClasses.clsEnums.eImportTypes.MBCS_File
-					' The MBCS types pass the inserted and updated counts for Beobachtungen.
-					' All other cases pass -1 for both.
-					_Application.AddLog(LogAction, "Import abgebrochen: MultiBaseCS-Datei" & DatenverlustString, "Importdatei: " & _FileName, _Import_MBCS_MultiBaseCS.Counter_Inserted(Tables.clsTables.eTables.Beobachtungen), _Import_MBCS_MultiBaseCS.Counter_Updated(Tables.clsTables.eTables.Beobachtungen))
-				Case BaseClasses.clsEnums.eImportTypes.MBCS_File
-					_Application.AddLog(LogAction, "Import abgebrochen: MultiBaseCS-Datenbank" & DatenverlustString, "Importdatei: " & _FileName, _Import_MBCS_MultiBaseCS.Counter_Inserted(Tables.clsTables.eTables.Beobachtungen), _Import_MBCS_MultiBaseCS.Counter_Updated(Tables.clsTables.eTables.Beobachtungen))
-				Case BaseClasses.clsEnums.eImportTypes.MBCS_Online
-					' Remote storage has no local file, so the storage ID is logged instead of
-					' _FileName.
-					_Application.AddLog(LogAction, "Import abgebrochen: MultiBaseCS-Online-Speicher" & DatenverlustString, "Speicher-ID: " & Properties_Import_MBCS_MultiBaseCS.MBCSStorage_ID_Storage, _Import_MBCS_MultiBaseCS.Counter_Inserted(Tables.clsTables.eTables.Beobachtungen), _Import_MBCS_MultiBaseCS.Counter_Updated(Tables.clsTables.eTables.Beobachtungen))
+				' set aside: clsImport_MBCS_MultiBaseCS not in the build: Case BaseClasses.clsEnums.eImportTypes.MBCS_File
+					' ' The MBCS types pass the inserted and updated counts for Beobachtungen.
+					' ' All other cases pass -1 for both.
+					' _Application.AddLog(LogAction, "Import abgebrochen: MultiBaseCS-Datei" & DatenverlustString, "Importdatei: " & _FileName, _Import_MBCS_MultiBaseCS.Counter_Inserted(Tables.clsTables.eTables.tblDaten), _Import_MBCS_MultiBaseCS.Counter_Updated(Tables.clsTables.eTables.tblDaten))
+				' set aside: clsImport_MBCS_MultiBaseCS not in the build: Case BaseClasses.clsEnums.eImportTypes.MBCS_UDL
+					' _Application.AddLog(LogAction, "Import abgebrochen: MultiBaseCS-Datenbank" & DatenverlustString, "Importdatei: " & _FileName, _Import_MBCS_MultiBaseCS.Counter_Inserted(Tables.clsTables.eTables.tblDaten), _Import_MBCS_MultiBaseCS.Counter_Updated(Tables.clsTables.eTables.tblDaten))
+				' set aside: clsImport_MBCS_MultiBaseCS not in the build: Case BaseClasses.clsEnums.eImportTypes.MBCS_Online
+					' ' Remote storage has no local file, so the storage ID is logged instead of
+					' ' _FileName.
+					' _Application.AddLog(LogAction, "Import abgebrochen: MultiBaseCS-Online-Speicher" & DatenverlustString, "Speicher-ID: " & Properties_Import_MBCS_MultiBaseCS.MBCSStorage_ID_Storage, _Import_MBCS_MultiBaseCS.Counter_Inserted(Tables.clsTables.eTables.tblDaten), _Import_MBCS_MultiBaseCS.Counter_Updated(Tables.clsTables.eTables.tblDaten))
 				Case BaseClasses.clsEnums.eImportTypes.Images
 					_Application.AddLog(LogAction, "Import abgebrochen: Bilder und Dokumente" & DatenverlustString, "Importdatei: " & _FileName & ", " & NumWorkDone & " verarbeitet", -1, -1)
 				Case BaseClasses.clsEnums.eImportTypes.Shape_Orte
@@ -335,7 +320,7 @@ Partial Public Class clsImport
 					End Select
 				Case BaseClasses.clsEnums.eImportTypes.Tables
 					Select Case Properties_Import_Table.Table_Type
-						Case BaseClasses.clsEnums.eInterfaceTableType.VerschiedeneKorrekturen
+						Case BaseClasses.clsEnums.eInterfaceTableType.KorrekturElemente
 							_Application.AddLog(LogAction, "Import abgebrochen: Korrekturliste" & DatenverlustString, "Speicher-ID: " & Properties_Import_Table.Storage_ID_Storage & ", " & NumWorkDone & " verarbeitet", -1, -1)
 					End Select
 				Case BaseClasses.clsEnums.eImportTypes.FILE_Beobachtungen

@@ -19,21 +19,21 @@ Partial Public Class clsImport
         Case eImportTypes.DarwinCore
           If _Import_DarwinCore Is Nothing Then Return New List(Of clsLogItem)
           Return _Import_DarwinCore.ImportErrors
-        Case eImportTypes.Biofliege
-          If _Import_Biofliege Is Nothing Then Return New List(Of clsLogItem)
-          Return _Import_Biofliege.ImportErrors
-        Case eImportTypes.FFH_Monitoring_MDB
-          If _Import_FFH_Monitoring_MDB Is Nothing Then Return New List(Of clsLogItem)
-          Return _Import_FFH_Monitoring_MDB.ImportErrors
-        Case eImportTypes.XML_FlorWin
-          If _Import_FlorWin Is Nothing Then Return New List(Of clsLogItem)
-          Return _Import_FlorWin.ImportErrors
-        Case eImportTypes.XML_FFH_Monitoring
-          If _Import_FFH_Monitoring Is Nothing Then Return New List(Of clsLogItem)
-          Return _Import_FFH_Monitoring.ImportErrors
-        Case eImportTypes.MBFiles
-          If _Import_MBFiles Is Nothing Then Return New List(Of clsLogItem)
-          Return _Import_MBFiles.ImportErrors
+        ' set aside: clsImport_Biofliege not in the build: Case eImportTypes.Biofliege
+          ' If _Import_Biofliege Is Nothing Then Return New List(Of clsLogItem)
+          ' Return _Import_Biofliege.ImportErrors
+        ' set aside: clsImport_FFH_Monitoring_MDB not in the build: Case eImportTypes.FFH_Monitoring_MDB
+          ' If _Import_FFH_Monitoring_MDB Is Nothing Then Return New List(Of clsLogItem)
+          ' Return _Import_FFH_Monitoring_MDB.ImportErrors
+        ' set aside: clsImport_FlorWin not in the build: Case eImportTypes.XML_FlorWin
+          ' If _Import_FlorWin Is Nothing Then Return New List(Of clsLogItem)
+          ' Return _Import_FlorWin.ImportErrors
+        ' set aside: clsImport_FFH_Monitoring not in the build: Case eImportTypes.XML_FFH_Monitoring
+          ' If _Import_FFH_Monitoring Is Nothing Then Return New List(Of clsLogItem)
+          ' Return _Import_FFH_Monitoring.ImportErrors
+        ' set aside: clsImport_MBFiles not in the build: Case eImportTypes.MBFiles
+          ' If _Import_MBFiles Is Nothing Then Return New List(Of clsLogItem)
+          ' Return _Import_MBFiles.ImportErrors
         Case eImportTypes.Shape_Orte
           If _Import_Shape_Orte Is Nothing Then Return New List(Of clsLogItem)
           Return _Import_Shape_Orte.ImportErrors
@@ -41,58 +41,58 @@ Partial Public Class clsImport
           If _Import_FloraMV Is Nothing Then Return New List(Of clsLogItem)
           Return _Import_FloraMV.ImportErrors
         ' Both Excel observation variants are run by the same importer.
-        Case eImportTypes.Excel_Beobachtungen, eImportTypes.Excel_Beobachtungen_Werte_mit_Feldnamen
-          If _Import_Excel_Beobachtungen Is Nothing Then Return New List(Of clsLogItem)
-          Return _Import_Excel_Beobachtungen.ImportErrors
+        ' set aside: clsImport_Excel_Beobachtungen not in the build: Case eImportTypes.Excel_Beobachtungen, eImportTypes.Excel_Beobachtungen_Werte_mit_Feldnamen
+          ' If _Import_Excel_Beobachtungen Is Nothing Then Return New List(Of clsLogItem)
+          ' Return _Import_Excel_Beobachtungen.ImportErrors
         Case eImportTypes.Excel_Orte
           If _Import_Excel_Orte Is Nothing Then Return New List(Of clsLogItem)
           Return _Import_Excel_Orte.ImportErrors
-        Case eImportTypes.FischartenKataster
-          If _Import_FischartenKataster Is Nothing Then Return New List(Of clsLogItem)
-          Return _Import_FischartenKataster.ImportErrors
-        Case eImportTypes.Excel_BatBase_LogFlights
+        ' set aside: clsImport_FischartenKataster not in the build: Case eImportTypes.FischartenKataster
+          ' If _Import_FischartenKataster Is Nothing Then Return New List(Of clsLogItem)
+          ' Return _Import_FischartenKataster.ImportErrors
+        Case eImportTypes.Excel_BatBase
           If _Import_Excel_BatBase Is Nothing Then Return New List(Of clsLogItem)
           Return _Import_Excel_BatBase.ImportErrors
-        Case eImportTypes.MBCS_File
-          If _Import_MBCS_MultiBaseCS Is Nothing Then Return New List(Of clsLogItem)
-          Return _Import_MBCS_MultiBaseCS.ImportErrors
+        ' set aside: clsImport_MBCS_MultiBaseCS not in the build: Case eImportTypes.MBCS_File
+          ' If _Import_MBCS_MultiBaseCS Is Nothing Then Return New List(Of clsLogItem)
+          ' Return _Import_MBCS_MultiBaseCS.ImportErrors
         ' Referenzlistenupdate has no importer of its own and reports the errors of the
         ' MultiBaseCS importer.
-        Case eImportTypes.MBREF_Referenzlistenupdate
-          If _Import_MBCS_MultiBaseCS Is Nothing Then Return New List(Of clsLogItem)
-          Return _Import_MBCS_MultiBaseCS.ImportErrors
-        Case eImportTypes.Images
-          If _Import_Images Is Nothing Then Return New List(Of clsLogItem)
-          Return _Import_Images.ImportErrors
-        Case eImportTypes.MBREF_Referenzlistenupdate
-          If _Import_MBRef Is Nothing Then Return New List(Of clsLogItem)
-          Return _Import_MBRef.ImportErrors
-        Case eImportTypes.WinArt
-          If _Import_WinArt Is Nothing Then Return New List(Of clsLogItem)
-          Return _Import_WinArt.ImportErrors
-        Case eImportTypes.Insectis
-          If _Import_Insectis Is Nothing Then Return New List(Of clsLogItem)
-          Return _Import_Insectis.ImportErrors
+        ' set aside: clsImport_MBCS_MultiBaseCS not in the build: Case eImportTypes.MBREF_Referenzlistenupdate
+          ' If _Import_MBCS_MultiBaseCS Is Nothing Then Return New List(Of clsLogItem)
+          ' Return _Import_MBCS_MultiBaseCS.ImportErrors
+        ' set aside: clsImport_Images not in the build: Case eImportTypes.Images
+          ' If _Import_Images Is Nothing Then Return New List(Of clsLogItem)
+          ' Return _Import_Images.ImportErrors
+        ' set aside: clsImport_MBRef_Referenzlistenupdate not in the build: Case eImportTypes.MBREF_Referenzlistenupdate
+          ' If _Import_MBRef Is Nothing Then Return New List(Of clsLogItem)
+          ' Return _Import_MBRef.ImportErrors
+        ' set aside: clsImport_WinArt not in the build: Case eImportTypes.WinArt
+          ' If _Import_WinArt Is Nothing Then Return New List(Of clsLogItem)
+          ' Return _Import_WinArt.ImportErrors
+        ' set aside: clsImport_Insectis not in the build: Case eImportTypes.Insectis
+          ' If _Import_Insectis Is Nothing Then Return New List(Of clsLogItem)
+          ' Return _Import_Insectis.ImportErrors
         Case eImportTypes.REST_Naturgucker
           If _Import_REST_Naturgucker Is Nothing Then Return New List(Of clsLogItem)
           Return _Import_REST_Naturgucker.ImportErrors
-        Case eImportTypes.REST_Artenfinder
-          If _Import_REST_Artenfinder Is Nothing Then Return New List(Of clsLogItem)
-          Return _Import_REST_Artenfinder.ImportErrors
+        ' set aside: clsImport_REST_Artenfinder not in the build: Case eImportTypes.REST_Artenfinder
+          ' If _Import_REST_Artenfinder Is Nothing Then Return New List(Of clsLogItem)
+          ' Return _Import_REST_Artenfinder.ImportErrors
         Case eImportTypes.REST_Werbeo
           If _Import_REST_Werbeo Is Nothing Then Return New List(Of clsLogItem)
           Return _Import_REST_Werbeo.ImportErrors
-        Case eImportTypes.REST_InSax
-          If _Import_REST_InSax Is Nothing Then Return New List(Of clsLogItem)
-          Return _Import_REST_InSax.ImportErrors
-        ' CDDA errors come from the cloud importer.
-        Case eImportTypes.CDDA
+        ' set aside: clsImport_REST_InSax not in the build: Case eImportTypes.REST_InSax
+          ' If _Import_REST_InSax Is Nothing Then Return New List(Of clsLogItem)
+          ' Return _Import_REST_InSax.ImportErrors
+        ' Cloud errors come from the cloud importer.
+        Case eImportTypes.MBCS_Cloud
           If _Import_Cloud Is Nothing Then Return New List(Of clsLogItem)
           Return _Import_Cloud.ImportErrors
         ' Ornitho and the combined Ornitho and Naturgucker import share the Ornitho importer.
-        Case eImportTypes.REST_Ornitho, eImportTypes.REST_Ornitho_und_Naturgucker
-          If _Import_REST_Ornitho Is Nothing Then Return New List(Of clsLogItem)
-          Return _Import_REST_Ornitho.ImportErrors
+        ' set aside: clsImport_REST_Ornitho not in the build: Case eImportTypes.REST_Ornitho, eImportTypes.REST_Ornitho_und_Naturgucker
+          ' If _Import_REST_Ornitho Is Nothing Then Return New List(Of clsLogItem)
+          ' Return _Import_REST_Ornitho.ImportErrors
         Case eImportTypes.FILE_Beobachtungen
           If _Import_File_Beobachtungen Is Nothing Then Return New List(Of clsLogItem)
           Return _Import_File_Beobachtungen.ImportErrors
@@ -114,61 +114,61 @@ Partial Public Class clsImport
           Return Nothing
       End Select
 
-#Region "Tabellen ermitteln"
-      Dim tabn As List(Of Tables.clsTables.eTables) = _Import_MBCS_MultiBaseCS.InfoItemsTables
-      ' With no tables the result is Nothing, not an empty DataSet, so callers must check for
-      ' Nothing.
-      If tabn.Count = 0 Then Return Nothing
-#End Region
+' #Region "Tabellen ermitteln"
+      ' Dim tabn As List(Of Tables.clsTables.eTables) = _Import_MBCS_MultiBaseCS.InfoItemsTables
+      ' ' With no tables the result is Nothing, not an empty DataSet, so callers must check for
+      ' ' Nothing.
+      ' If tabn.Count = 0 Then Return Nothing
+' #End Region
 
-      Dim ds As New DataSet
-      Dim dt As DataTable = New DataTable
-      Dim col As DataColumn
-      Dim row As DataRow
-      Dim tab As clsTable
-      Dim infos As List(Of BaseClasses.clsDataRowInfoItem)
+      ' Dim ds As New DataSet
+      ' Dim dt As DataTable = New DataTable
+      ' Dim col As DataColumn
+      ' Dim row As DataRow
+      ' Dim tab As clsTable
+      ' Dim infos As List(Of BaseClasses.clsDataRowInfoItem)
 
-      ' Every column is a String, so every value must be text before it is stored.
-      col = New DataColumn("Tabelle", System.Type.GetType("System.String"))
-      dt.Columns.Add(col)
-      col = New DataColumn("Schlüsselfeld", System.Type.GetType("System.String"))
-      dt.Columns.Add(col)
-      col = New DataColumn("Schlüsselwert", System.Type.GetType("System.String"))
-      dt.Columns.Add(col)
-      col = New DataColumn("Bezeichnung", System.Type.GetType("System.String"))
-      dt.Columns.Add(col)
-      col = New DataColumn("Modus", System.Type.GetType("System.String"))
-      dt.Columns.Add(col)
-      col = New DataColumn("Info", System.Type.GetType("System.String"))
-      dt.Columns.Add(col)
+      ' ' Every column is a String, so every value must be text before it is stored.
+      ' col = New DataColumn("Tabelle", System.Type.GetType("System.String"))
+      ' dt.Columns.Add(col)
+      ' col = New DataColumn("Schlüsselfeld", System.Type.GetType("System.String"))
+      ' dt.Columns.Add(col)
+      ' col = New DataColumn("Schlüsselwert", System.Type.GetType("System.String"))
+      ' dt.Columns.Add(col)
+      ' col = New DataColumn("Bezeichnung", System.Type.GetType("System.String"))
+      ' dt.Columns.Add(col)
+      ' col = New DataColumn("Modus", System.Type.GetType("System.String"))
+      ' dt.Columns.Add(col)
+      ' col = New DataColumn("Info", System.Type.GetType("System.String"))
+      ' dt.Columns.Add(col)
 
-      For Each tabe As clsTables.eTables In tabn
-        infos = _Import_MBCS_MultiBaseCS.InfoItems(tabe)
-        tab = New clsTable(tabe)
-        For Each inf In infos
-          ' Rows.Add with no values appends a row with default values and returns it. The row is
-          ' already in the table before its fields are set.
-          row = dt.Rows.Add
-          With row
-            .Item("Tabelle") = tab.TableName
-            .Item("Schlüsselfeld") = tab.KeyFieldName
-            ' Guid keys are written in the standard GUID format. Other keys are written as plain
-            ' text.
-            If tab.KeyFieldDataType = System.Type.GetType("System.Guid") Then
-              .Item("Schlüsselwert") = clsGlobalFunctions.FormatGUID_Std(CStr(inf.KeyFieldValue))
-            Else
-              .Item("Schlüsselwert") = CStr(inf.KeyFieldValue)
-            End If
+      ' For Each tabe As clsTables.eTables In tabn
+        ' infos = _Import_MBCS_MultiBaseCS.InfoItems(tabe)
+        ' tab = New clsTable(tabe)
+        ' For Each inf In infos
+          ' ' Rows.Add with no values appends a row with default values and returns it. The row is
+          ' ' already in the table before its fields are set.
+          ' row = dt.Rows.Add
+          ' With row
+            ' .Item("Tabelle") = tab.TableName
+            ' .Item("Schlüsselfeld") = tab.KeyFieldName
+            ' ' Guid keys are written in the standard GUID format. Other keys are written as plain
+            ' ' text.
+            ' If tab.KeyFieldDataType = System.Type.GetType("System.Guid") Then
+              ' .Item("Schlüsselwert") = clsGlobalFunctions.FormatGUID_Std(CStr(inf.KeyFieldValue))
+            ' Else
+              ' .Item("Schlüsselwert") = CStr(inf.KeyFieldValue)
+            ' End If
 
-            .Item("Bezeichnung") = GetFieldTextValue(CStr(inf.Caption))
-            .Item("Modus") = GetFieldTextValue(CStr(inf.Modus))
-            .Item("Info") = GetFieldTextValue(CStr(inf.Info))
-          End With
-        Next inf
-      Next
+            ' .Item("Bezeichnung") = GetFieldTextValue(CStr(inf.Caption))
+            ' .Item("Modus") = GetFieldTextValue(CStr(inf.Modus))
+            ' .Item("Info") = GetFieldTextValue(CStr(inf.Info))
+          ' End With
+        ' Next inf
+      ' Next
 
-      ds.Tables.Add(dt)
-      Return ds
+      ' ds.Tables.Add(dt)
+      ' Return ds
     End Get
   End Property
 #End Region
@@ -184,66 +184,66 @@ Partial Public Class clsImport
           Return Nothing
       End Select
 
-#Region "Tabellen ermitteln"
-      Dim tabn As List(Of Tables.clsTables.eTables) = _Import_MBCS_MultiBaseCS.ChangedItemsTables
-      ' Nothing rather than an empty DataSet when no table has changes.
-      If tabn.Count = 0 Then Return Nothing
-#End Region
+' #Region "Tabellen ermitteln"
+      ' Dim tabn As List(Of Tables.clsTables.eTables) = _Import_MBCS_MultiBaseCS.ChangedItemsTables
+      ' ' Nothing rather than an empty DataSet when no table has changes.
+      ' If tabn.Count = 0 Then Return Nothing
+' #End Region
 
-      Dim ds As New DataSet
-      Dim dt As DataTable = New DataTable
-      Dim col As DataColumn
-      Dim row As DataRow
-      Dim tab As clsTable
-      Dim changes As List(Of BaseClasses.clsDataRowChangeItem)
+      ' Dim ds As New DataSet
+      ' Dim dt As DataTable = New DataTable
+      ' Dim col As DataColumn
+      ' Dim row As DataRow
+      ' Dim tab As clsTable
+      ' Dim changes As List(Of BaseClasses.clsDataRowChangeItem)
 
-      col = New DataColumn("Tabelle", System.Type.GetType("System.String"))
-      dt.Columns.Add(col)
-      col = New DataColumn("Schlüsselfeld", System.Type.GetType("System.String"))
-      dt.Columns.Add(col)
-      col = New DataColumn("Schlüsselwert", System.Type.GetType("System.String"))
-      dt.Columns.Add(col)
-      col = New DataColumn("Datenfeld", System.Type.GetType("System.String"))
-      dt.Columns.Add(col)
-      col = New DataColumn("Alter Wert", System.Type.GetType("System.String"))
-      dt.Columns.Add(col)
-      col = New DataColumn("Neuer Wert", System.Type.GetType("System.String"))
-      dt.Columns.Add(col)
+      ' col = New DataColumn("Tabelle", System.Type.GetType("System.String"))
+      ' dt.Columns.Add(col)
+      ' col = New DataColumn("Schlüsselfeld", System.Type.GetType("System.String"))
+      ' dt.Columns.Add(col)
+      ' col = New DataColumn("Schlüsselwert", System.Type.GetType("System.String"))
+      ' dt.Columns.Add(col)
+      ' col = New DataColumn("Datenfeld", System.Type.GetType("System.String"))
+      ' dt.Columns.Add(col)
+      ' col = New DataColumn("Alter Wert", System.Type.GetType("System.String"))
+      ' dt.Columns.Add(col)
+      ' col = New DataColumn("Neuer Wert", System.Type.GetType("System.String"))
+      ' dt.Columns.Add(col)
 
-      For Each tabe As clsTables.eTables In tabn
-        changes = _Import_MBCS_MultiBaseCS.ChangedItems(tabe)
-        tab = New clsTable(tabe)
-        For Each change In changes
-          ' Date_Changed is left out of the review table, whatever its case or surrounding spaces.
-          ' Other excluded columns must be added here in upper case, because the trimmed name is
-          ' compared after ToUpper.
-          Select Case change.ColumnName.Trim.ToUpper
-            Case "Date_Changed".ToUpper
-              Continue For
-          End Select
+      ' For Each tabe As clsTables.eTables In tabn
+        ' changes = _Import_MBCS_MultiBaseCS.ChangedItems(tabe)
+        ' tab = New clsTable(tabe)
+        ' For Each change In changes
+          ' ' Date_Changed is left out of the review table, whatever its case or surrounding spaces.
+          ' ' Other excluded columns must be added here in upper case, because the trimmed name is
+          ' ' compared after ToUpper.
+          ' Select Case change.ColumnName.Trim.ToUpper
+            ' Case "Date_Changed".ToUpper
+              ' Continue For
+          ' End Select
 
-          row = dt.Rows.Add
-          With row
-            .Item("Tabelle") = tab.TableName
-            .Item("Schlüsselfeld") = tab.KeyFieldName
-            If tab.KeyFieldDataType = System.Type.GetType("System.Guid") Then
-              .Item("Schlüsselwert") = clsGlobalFunctions.FormatGUID_Std(CStr(change.KeyFieldValue))
-            Else
-              .Item("Schlüsselwert") = CStr(change.KeyFieldValue)
-            End If
+          ' row = dt.Rows.Add
+          ' With row
+            ' .Item("Tabelle") = tab.TableName
+            ' .Item("Schlüsselfeld") = tab.KeyFieldName
+            ' If tab.KeyFieldDataType = System.Type.GetType("System.Guid") Then
+              ' .Item("Schlüsselwert") = clsGlobalFunctions.FormatGUID_Std(CStr(change.KeyFieldValue))
+            ' Else
+              ' .Item("Schlüsselwert") = CStr(change.KeyFieldValue)
+            ' End If
 
-            .Item("Datenfeld") = GetFieldTextValue(change.ColumnName)
-            ' The column name is passed so that each field's value can be turned into text
-            ' according to its own field.
-            .Item("Alter Wert") = GetTextValue(change.ColumnName, CObj(change.OldValue))
-            .Item("Neuer Wert") = GetTextValue(change.ColumnName, CObj(change.NewValue))
+            ' .Item("Datenfeld") = GetFieldTextValue(change.ColumnName)
+            ' ' The column name is passed so that each field's value can be turned into text
+            ' ' according to its own field.
+            ' .Item("Alter Wert") = GetTextValue(change.ColumnName, CObj(change.OldValue))
+            ' .Item("Neuer Wert") = GetTextValue(change.ColumnName, CObj(change.NewValue))
 
-          End With
-        Next change
-      Next
+          ' End With
+        ' Next change
+      ' Next
 
-      ds.Tables.Add(dt)
-      Return ds
+      ' ds.Tables.Add(dt)
+      ' Return ds
     End Get
   End Property
 #End Region

@@ -24,25 +24,25 @@ Partial Public Class clsImport
                 ' These three types read the Informations list straight from the MultiBaseCS
                 ' importer. ImportStat has no case for them and would return an empty
                 ' statistic, which would leave the table without rows.
-                Case eImportTypes.MBCS_File, eImportTypes.MBCS_MultiBaseCS_Update, eImportTypes.Files_MBCS_Surfaces
-                    'Global-Informationen
-                    DC = New DataColumn("Information", System.Type.GetType("System.String"))
-                    ' The column is added even when the importer is missing or has no
-                    ' informations. The result is then a one-column table with zero rows.
-                    DT.Columns.Add(DC)
+                ' set aside: clsImport_MBCS_MultiBaseCS not in the build: Case eImportTypes.MBCS_File, eImportTypes.MBCS_MultiBaseCS_Update, eImportTypes.Files_MBCS_Surfaces
+                    ' 'Global-Informationen
+                    ' DC = New DataColumn("Information", System.Type.GetType("System.String"))
+                    ' ' The column is added even when the importer is missing or has no
+                    ' ' informations. The result is then a one-column table with zero rows.
+                    ' DT.Columns.Add(DC)
 
 
-                    If _Import_MBCS_MultiBaseCS IsNot Nothing Then
-                        If _Import_MBCS_MultiBaseCS.Informations.Count > 0 Then
+                    ' If _Import_MBCS_MultiBaseCS IsNot Nothing Then
+                        ' If _Import_MBCS_MultiBaseCS.Informations.Count > 0 Then
 
-                            For Each S As String In _Import_MBCS_MultiBaseCS.Informations
-                                DR = DT.Rows.Add()
-                                With DR
-                                    .Item("Information") = S
-                                End With
-                            Next
-                        End If
-                    End If
+                            ' For Each S As String In _Import_MBCS_MultiBaseCS.Informations
+                                ' DR = DT.Rows.Add()
+                                ' With DR
+                                    ' .Item("Information") = S
+                                ' End With
+                            ' Next
+                        ' End If
+                    ' End If
 
 
                 ' The column layout depends on which lists hold entries. With extended
@@ -94,7 +94,7 @@ Partial Public Class clsImport
                         Next
                     End If
 
-                ' All other types use a single Information column, including Rest_Helpers and
+                ' All other types use a single Information column, including Tables and
                 ' the types that have no case in ImportStat. Here the list is taken in stored
                 ' order, unlike the sorted order used for FFH_Monitoring. When nothing is
                 ' present, the table keeps its column and has no rows.
@@ -123,6 +123,23 @@ Partial Public Class clsImport
     End Property
 
     ''' <summary>
+    ''' The counts of the current statistic, one row per count: Bezeichnung and Wert.
+    ''' </summary>
+    Public ReadOnly Property ImportStat_Dataset As DataSet
+        Get
+            Dim Result As New DataSet
+            Dim DT As DataTable = Result.Tables.Add()
+            DT.Columns.Add("Bezeichnung", GetType(String))
+            DT.Columns.Add("Wert", GetType(String))
+            DT.Rows.Add("Zu verarbeiten", CStr(ImportStat.NumToWork))
+            DT.Rows.Add("Verarbeitet", CStr(ImportStat.NumDone))
+            DT.Rows.Add("Importiert", CStr(ImportStat.NumImported))
+            DT.Rows.Add("Nicht importiert", CStr(ImportStat.NumNotImported))
+            Return Result
+        End Get
+    End Property
+
+    ''' <summary>
     ''' Statistik
     ''' </summary>
     ''' <value></value>
@@ -135,38 +152,38 @@ Partial Public Class clsImport
             ' statistic instead of Nothing.
             Select Case Type
 
-                Case eImportTypes.Biofliege
-                    If _Import_Biofliege Is Nothing Then
-                        ' While the importer is missing, every call builds a fresh
-                        ' clsImportStat. Anything written to the returned object is lost, and
-                        ' two calls never return the same instance.
-                        Return New clsImportStat
-                    End If
-                    Return _Import_Biofliege.ImportStat
+                ' set aside: clsImport_Biofliege not in the build: Case eImportTypes.Biofliege
+                    ' If _Import_Biofliege Is Nothing Then
+                        ' ' While the importer is missing, every call builds a fresh
+                        ' ' clsImportStat. Anything written to the returned object is lost, and
+                        ' ' two calls never return the same instance.
+                        ' Return New clsImportStat
+                    ' End If
+                    ' Return _Import_Biofliege.ImportStat
 
-                Case eImportTypes.FFH_Monitoring_MDB
-                    If _Import_FFH_Monitoring_MDB Is Nothing Then
-                        Return New clsImportStat
-                    End If
-                    Return _Import_FFH_Monitoring_MDB.ImportStat
+                ' set aside: clsImport_FFH_Monitoring_MDB not in the build: Case eImportTypes.FFH_Monitoring_MDB
+                    ' If _Import_FFH_Monitoring_MDB Is Nothing Then
+                        ' Return New clsImportStat
+                    ' End If
+                    ' Return _Import_FFH_Monitoring_MDB.ImportStat
 
-                Case eImportTypes.XML_FlorWin
-                    If _Import_FlorWin Is Nothing Then
-                        Return New clsImportStat
-                    End If
-                    Return _Import_FlorWin.ImportStat
+                ' set aside: clsImport_FlorWin not in the build: Case eImportTypes.XML_FlorWin
+                    ' If _Import_FlorWin Is Nothing Then
+                        ' Return New clsImportStat
+                    ' End If
+                    ' Return _Import_FlorWin.ImportStat
 
-                Case clsEnums.eImportTypes.XML_FFH_Monitoring
-                    If _Import_FFH_Monitoring Is Nothing Then
-                        Return New clsImportStat
-                    End If
-                    Return _Import_FFH_Monitoring.ImportStat
+                ' set aside: clsImport_FFH_Monitoring not in the build: Case clsEnums.eImportTypes.XML_FFH_Monitoring
+                    ' If _Import_FFH_Monitoring Is Nothing Then
+                        ' Return New clsImportStat
+                    ' End If
+                    ' Return _Import_FFH_Monitoring.ImportStat
 
-                Case eImportTypes.MBFiles
-                    If _Import_MBFiles Is Nothing Then
-                        Return New clsImportStat
-                    End If
-                    Return _Import_MBFiles.ImportStat
+                ' set aside: clsImport_MBFiles not in the build: Case eImportTypes.MBFiles
+                    ' If _Import_MBFiles Is Nothing Then
+                        ' Return New clsImportStat
+                    ' End If
+                    ' Return _Import_MBFiles.ImportStat
 
                 Case eImportTypes.Shape_Orte
                     If _Import_Shape_Orte Is Nothing Then
@@ -182,11 +199,11 @@ Partial Public Class clsImport
 
                 ' Both Excel observation types use the single _Import_Excel_Beobachtungen
                 ' importer.
-                Case eImportTypes.Excel_Beobachtungen, eImportTypes.Files_Excel_Beobachtungen_Umwelt
-                    If _Import_Excel_Beobachtungen Is Nothing Then
-                        Return New clsImportStat
-                    End If
-                    Return _Import_Excel_Beobachtungen.ImportStat
+                ' set aside: clsImport_Excel_Beobachtungen not in the build: Case eImportTypes.Excel_Beobachtungen, eImportTypes.Files_Excel_Beobachtungen_Umwelt
+                    ' If _Import_Excel_Beobachtungen Is Nothing Then
+                        ' Return New clsImportStat
+                    ' End If
+                    ' Return _Import_Excel_Beobachtungen.ImportStat
 
                 Case eImportTypes.Excel_Orte
                     If _Import_Excel_Orte Is Nothing Then
@@ -194,11 +211,11 @@ Partial Public Class clsImport
                     End If
                     Return _Import_Excel_Orte.ImportStat
 
-                Case eImportTypes.FischartenKataster
-                    If _Import_FischartenKataster Is Nothing Then
-                        Return New clsImportStat
-                    End If
-                    Return _Import_FischartenKataster.ImportStat
+                ' set aside: clsImport_FischartenKataster not in the build: Case eImportTypes.FischartenKataster
+                    ' If _Import_FischartenKataster Is Nothing Then
+                        ' Return New clsImportStat
+                    ' End If
+                    ' Return _Import_FischartenKataster.ImportStat
 
                 Case eImportTypes.Excel_BatBase
                     If _Import_Excel_BatBase Is Nothing Then
@@ -206,29 +223,29 @@ Partial Public Class clsImport
                     End If
                     Return _Import_Excel_BatBase.ImportStat
 
-                Case eImportTypes.Images
-                    If _Import_Images Is Nothing Then
-                        Return New clsImportStat
-                    End If
-                    Return _Import_Images.ImportStat
+                ' set aside: clsImport_Images not in the build: Case eImportTypes.Images
+                    ' If _Import_Images Is Nothing Then
+                        ' Return New clsImportStat
+                    ' End If
+                    ' Return _Import_Images.ImportStat
 
-                Case eImportTypes.MBREF_Referenzlistenupdate
-                    If _Import_MBRef Is Nothing Then
-                        Return New clsImportStat
-                    End If
-                    Return _Import_MBRef.ImportStat
+                ' set aside: clsImport_MBRef_Referenzlistenupdate not in the build: Case eImportTypes.MBREF_Referenzlistenupdate
+                    ' If _Import_MBRef Is Nothing Then
+                        ' Return New clsImportStat
+                    ' End If
+                    ' Return _Import_MBRef.ImportStat
 
-                Case eImportTypes.WinArt
-                    If _Import_WinArt Is Nothing Then
-                        Return New clsImportStat
-                    End If
-                    Return _Import_WinArt.ImportStat
+                ' set aside: clsImport_WinArt not in the build: Case eImportTypes.WinArt
+                    ' If _Import_WinArt Is Nothing Then
+                        ' Return New clsImportStat
+                    ' End If
+                    ' Return _Import_WinArt.ImportStat
 
-                Case eImportTypes.Insectis
-                    If _Import_Insectis Is Nothing Then
-                        Return New clsImportStat
-                    End If
-                    Return _Import_Insectis.ImportStat
+                ' set aside: clsImport_Insectis not in the build: Case eImportTypes.Insectis
+                    ' If _Import_Insectis Is Nothing Then
+                        ' Return New clsImportStat
+                    ' End If
+                    ' Return _Import_Insectis.ImportStat
 
                 Case eImportTypes.REST_Naturgucker
                     If _Import_REST_Naturgucker Is Nothing Then
@@ -236,11 +253,11 @@ Partial Public Class clsImport
                     End If
                     Return _Import_REST_Naturgucker.ImportStat
 
-                Case eImportTypes.REST_Artenfinder
-                    If _Import_REST_Artenfinder Is Nothing Then
-                        Return New clsImportStat
-                    End If
-                    Return _Import_REST_Artenfinder.ImportStat
+                ' set aside: clsImport_REST_Artenfinder not in the build: Case eImportTypes.REST_Artenfinder
+                    ' If _Import_REST_Artenfinder Is Nothing Then
+                        ' Return New clsImportStat
+                    ' End If
+                    ' Return _Import_REST_Artenfinder.ImportStat
 
                 Case eImportTypes.REST_Werbeo
                     If _Import_REST_Werbeo Is Nothing Then
@@ -248,11 +265,11 @@ Partial Public Class clsImport
                     End If
                     Return _Import_REST_Werbeo.ImportStat
 
-                Case eImportTypes.REST_InSax
-                    If _Import_REST_InSax Is Nothing Then
-                        Return New clsImportStat
-                    End If
-                    Return _Import_REST_InSax.ImportStat
+                ' set aside: clsImport_REST_InSax not in the build: Case eImportTypes.REST_InSax
+                    ' If _Import_REST_InSax Is Nothing Then
+                        ' Return New clsImportStat
+                    ' End If
+                    ' Return _Import_REST_InSax.ImportStat
 
                 Case eImportTypes.MBCS_Cloud
                     If _Import_Cloud Is Nothing Then
@@ -262,11 +279,11 @@ Partial Public Class clsImport
 
                 ' Rest_Ornitho and WinART_Observations both use the _Import_REST_Ornitho
                 ' importer, so both types show the same statistic object.
-                Case eImportTypes.REST_Ornitho, eImportTypes.WinArt
-                    If _Import_REST_Ornitho Is Nothing Then
-                        Return New clsImportStat
-                    End If
-                    Return _Import_REST_Ornitho.ImportStat
+                ' set aside: clsImport_REST_Ornitho not in the build: Case eImportTypes.REST_Ornitho, eImportTypes.WinArt
+                    ' If _Import_REST_Ornitho Is Nothing Then
+                        ' Return New clsImportStat
+                    ' End If
+                    ' Return _Import_REST_Ornitho.ImportStat
 
                 Case eImportTypes.FILE_Beobachtungen
                     If _Import_File_Beobachtungen Is Nothing Then
@@ -283,7 +300,7 @@ Partial Public Class clsImport
             End Select
 
             ' Types without a case above end up here with an empty statistic rather than
-            ' Nothing. These include the three MultiBaseCS types and Rest_Helpers. Callers can
+            ' Nothing. These include the three MultiBaseCS types and Tables. Callers can
             ' therefore read Information and ExtendedInformation without a null check.
             Return New clsImportStat
         End Get
@@ -303,44 +320,44 @@ Partial Public Class clsImport
             Select Case Type
 
 
-                Case eImportTypes.Biofliege
-                    If _Import_Biofliege Is Nothing Then
-                        Return clsEnums.eImportState.NoImport
-                    End If
-                    Return _Import_Biofliege.WorkState
+                ' set aside: clsImport_Biofliege not in the build: Case eImportTypes.Biofliege
+                    ' If _Import_Biofliege Is Nothing Then
+                        ' Return clsEnums.eImportState.NoImport
+                    ' End If
+                    ' Return _Import_Biofliege.WorkState
 
-                Case eImportTypes.FFH_Monitoring_MDB
-                    If _Import_FFH_Monitoring_MDB Is Nothing Then
-                        Return clsEnums.eImportState.NoImport
-                    End If
-                    Return _Import_FFH_Monitoring_MDB.WorkState
+                ' set aside: clsImport_FFH_Monitoring_MDB not in the build: Case eImportTypes.FFH_Monitoring_MDB
+                    ' If _Import_FFH_Monitoring_MDB Is Nothing Then
+                        ' Return clsEnums.eImportState.NoImport
+                    ' End If
+                    ' Return _Import_FFH_Monitoring_MDB.WorkState
 
                 ' Rest_Ornitho is handled here and WinART_Observations further down. Both read
                 ' the same _Import_REST_Ornitho instance, so the two types always report one
                 ' shared state.
-                Case eImportTypes.REST_Ornitho
-                    If _Import_REST_Ornitho Is Nothing Then
-                        Return clsEnums.eImportState.NoImport
-                    End If
-                    Return _Import_REST_Ornitho.WorkState
+                ' set aside: clsImport_REST_Ornitho not in the build: Case eImportTypes.REST_Ornitho
+                    ' If _Import_REST_Ornitho Is Nothing Then
+                        ' Return clsEnums.eImportState.NoImport
+                    ' End If
+                    ' Return _Import_REST_Ornitho.WorkState
 
-                Case eImportTypes.XML_FlorWin
-                    If _Import_FlorWin Is Nothing Then
-                        Return clsEnums.eImportState.NoImport
-                    End If
-                    Return _Import_FlorWin.WorkState
+                ' set aside: clsImport_FlorWin not in the build: Case eImportTypes.XML_FlorWin
+                    ' If _Import_FlorWin Is Nothing Then
+                        ' Return clsEnums.eImportState.NoImport
+                    ' End If
+                    ' Return _Import_FlorWin.WorkState
 
-                Case clsEnums.eImportTypes.XML_FFH_Monitoring
-                    If _Import_FFH_Monitoring Is Nothing Then
-                        Return clsEnums.eImportState.NoImport
-                    End If
-                    Return _Import_FFH_Monitoring.WorkState
+                ' set aside: clsImport_FFH_Monitoring not in the build: Case clsEnums.eImportTypes.XML_FFH_Monitoring
+                    ' If _Import_FFH_Monitoring Is Nothing Then
+                        ' Return clsEnums.eImportState.NoImport
+                    ' End If
+                    ' Return _Import_FFH_Monitoring.WorkState
 
-                Case eImportTypes.MBFiles
-                    If _Import_MBFiles Is Nothing Then
-                        Return clsEnums.eImportState.NoImport
-                    End If
-                    Return _Import_MBFiles.WorkState
+                ' set aside: clsImport_MBFiles not in the build: Case eImportTypes.MBFiles
+                    ' If _Import_MBFiles Is Nothing Then
+                        ' Return clsEnums.eImportState.NoImport
+                    ' End If
+                    ' Return _Import_MBFiles.WorkState
 
                 Case eImportTypes.Shape_Orte
                     If _Import_Shape_Orte Is Nothing Then
@@ -354,11 +371,11 @@ Partial Public Class clsImport
                     End If
                     Return _Import_FloraMV.WorkState
 
-                Case eImportTypes.Excel_Beobachtungen, eImportTypes.Files_Excel_Beobachtungen_Umwelt
-                    If _Import_Excel_Beobachtungen Is Nothing Then
-                        Return clsEnums.eImportState.NoImport
-                    End If
-                    Return _Import_Excel_Beobachtungen.WorkState
+                ' set aside: clsImport_Excel_Beobachtungen not in the build: Case eImportTypes.Excel_Beobachtungen, eImportTypes.Files_Excel_Beobachtungen_Umwelt
+                    ' If _Import_Excel_Beobachtungen Is Nothing Then
+                        ' Return clsEnums.eImportState.NoImport
+                    ' End If
+                    ' Return _Import_Excel_Beobachtungen.WorkState
 
                 Case eImportTypes.Excel_Orte
                     If _Import_Excel_Orte Is Nothing Then
@@ -366,11 +383,11 @@ Partial Public Class clsImport
                     End If
                     Return _Import_Excel_Orte.WorkState
 
-                Case eImportTypes.FischartenKataster
-                    If _Import_FischartenKataster Is Nothing Then
-                        Return clsEnums.eImportState.NoImport
-                    End If
-                    Return _Import_FischartenKataster.WorkState
+                ' set aside: clsImport_FischartenKataster not in the build: Case eImportTypes.FischartenKataster
+                    ' If _Import_FischartenKataster Is Nothing Then
+                        ' Return clsEnums.eImportState.NoImport
+                    ' End If
+                    ' Return _Import_FischartenKataster.WorkState
 
                 Case eImportTypes.Excel_BatBase
                     If _Import_Excel_BatBase Is Nothing Then
@@ -379,35 +396,35 @@ Partial Public Class clsImport
                     Return _Import_Excel_BatBase.WorkState
 
                 ' All three MultiBaseCS types read one shared importer.
-                Case eImportTypes.MBCS_File, eImportTypes.MBCS_MultiBaseCS_Update, eImportTypes.Files_MBCS_Surfaces
-                    If _Import_MBCS_MultiBaseCS Is Nothing Then
-                        Return clsEnums.eImportState.NoImport
-                    End If
-                    Return _Import_MBCS_MultiBaseCS.WorkState
+                ' set aside: clsImport_MBCS_MultiBaseCS not in the build: Case eImportTypes.MBCS_File, eImportTypes.MBCS_MultiBaseCS_Update, eImportTypes.Files_MBCS_Surfaces
+                    ' If _Import_MBCS_MultiBaseCS Is Nothing Then
+                        ' Return clsEnums.eImportState.NoImport
+                    ' End If
+                    ' Return _Import_MBCS_MultiBaseCS.WorkState
 
-                Case eImportTypes.Images
-                    If _Import_Images Is Nothing Then
-                        Return clsEnums.eImportState.NoImport
-                    End If
-                    Return _Import_Images.WorkState
+                ' set aside: clsImport_Images not in the build: Case eImportTypes.Images
+                    ' If _Import_Images Is Nothing Then
+                        ' Return clsEnums.eImportState.NoImport
+                    ' End If
+                    ' Return _Import_Images.WorkState
 
-                Case eImportTypes.MBREF_Referenzlistenupdate
-                    If _Import_MBRef Is Nothing Then
-                        Return clsEnums.eImportState.NoImport
-                    End If
-                    Return _Import_MBRef.WorkState
+                ' set aside: clsImport_MBRef_Referenzlistenupdate not in the build: Case eImportTypes.MBREF_Referenzlistenupdate
+                    ' If _Import_MBRef Is Nothing Then
+                        ' Return clsEnums.eImportState.NoImport
+                    ' End If
+                    ' Return _Import_MBRef.WorkState
 
-                Case eImportTypes.WinArt
-                    If _Import_WinArt Is Nothing Then
-                        Return clsEnums.eImportState.NoImport
-                    End If
-                    Return _Import_WinArt.WorkState
+                ' set aside: clsImport_WinArt not in the build: Case eImportTypes.WinArt
+                    ' If _Import_WinArt Is Nothing Then
+                        ' Return clsEnums.eImportState.NoImport
+                    ' End If
+                    ' Return _Import_WinArt.WorkState
 
-                Case eImportTypes.Insectis
-                    If _Import_Insectis Is Nothing Then
-                        Return clsEnums.eImportState.NoImport
-                    End If
-                    Return _Import_Insectis.WorkState
+                ' set aside: clsImport_Insectis not in the build: Case eImportTypes.Insectis
+                    ' If _Import_Insectis Is Nothing Then
+                        ' Return clsEnums.eImportState.NoImport
+                    ' End If
+                    ' Return _Import_Insectis.WorkState
 
                 Case eImportTypes.MBCS_Cloud
                     If _Import_Cloud Is Nothing Then
@@ -421,11 +438,11 @@ Partial Public Class clsImport
                     End If
                     Return _Import_REST_Naturgucker.WorkState
 
-                Case eImportTypes.REST_Artenfinder
-                    If _Import_REST_Artenfinder Is Nothing Then
-                        Return clsEnums.eImportState.NoImport
-                    End If
-                    Return _Import_REST_Artenfinder.WorkState
+                ' set aside: clsImport_REST_Artenfinder not in the build: Case eImportTypes.REST_Artenfinder
+                    ' If _Import_REST_Artenfinder Is Nothing Then
+                        ' Return clsEnums.eImportState.NoImport
+                    ' End If
+                    ' Return _Import_REST_Artenfinder.WorkState
 
                 Case eImportTypes.REST_Werbeo
                     If _Import_REST_Werbeo Is Nothing Then
@@ -433,22 +450,22 @@ Partial Public Class clsImport
                     End If
                     Return _Import_REST_Werbeo.WorkState
 
-                Case eImportTypes.REST_InSax
-                    If _Import_REST_InSax Is Nothing Then
-                        Return clsEnums.eImportState.NoImport
-                    End If
-                    Return _Import_REST_InSax.WorkState
+                ' set aside: clsImport_REST_InSax not in the build: Case eImportTypes.REST_InSax
+                    ' If _Import_REST_InSax Is Nothing Then
+                        ' Return clsEnums.eImportState.NoImport
+                    ' End If
+                    ' Return _Import_REST_InSax.WorkState
 
 
-                Case eImportTypes.WinArt
-                    If _Import_REST_Ornitho Is Nothing Then
-                        Return clsEnums.eImportState.NoImport
-                    End If
-                    Return _Import_REST_Ornitho.WorkState
+                ' set aside: clsImport_REST_Ornitho not in the build: Case eImportTypes.WinArt
+                    ' If _Import_REST_Ornitho Is Nothing Then
+                        ' Return clsEnums.eImportState.NoImport
+                    ' End If
+                    ' Return _Import_REST_Ornitho.WorkState
 
-                ' Rest_Helpers reports its state through _Import_Table. ImportStat has no case
+                ' Tables reports its state through _Import_Table. ImportStat has no case
                 ' for this type, so its statistic is always empty.
-                Case eImportTypes.Rest_Helpers
+                Case eImportTypes.Tables
                     If _Import_Table Is Nothing Then
                         Return clsEnums.eImportState.NoImport
                     End If
@@ -473,35 +490,35 @@ Partial Public Class clsImport
             ' so the getter still reports NoImport afterwards.
             Select Case Type
 
-                Case eImportTypes.Biofliege
-                    If _Import_Biofliege IsNot Nothing Then
-                        _Import_Biofliege.WorkState = value
-                    End If
+                ' set aside: clsImport_Biofliege not in the build: Case eImportTypes.Biofliege
+                    ' If _Import_Biofliege IsNot Nothing Then
+                        ' _Import_Biofliege.WorkState = value
+                    ' End If
 
-                Case eImportTypes.FFH_Monitoring_MDB
-                    If _Import_FFH_Monitoring_MDB IsNot Nothing Then
-                        _Import_FFH_Monitoring_MDB.WorkState = value
-                    End If
+                ' set aside: clsImport_FFH_Monitoring_MDB not in the build: Case eImportTypes.FFH_Monitoring_MDB
+                    ' If _Import_FFH_Monitoring_MDB IsNot Nothing Then
+                        ' _Import_FFH_Monitoring_MDB.WorkState = value
+                    ' End If
 
-                Case eImportTypes.REST_Ornitho
-                    If _Import_REST_Ornitho IsNot Nothing Then
-                        _Import_REST_Ornitho.WorkState = value
-                    End If
+                ' set aside: clsImport_REST_Ornitho not in the build: Case eImportTypes.REST_Ornitho
+                    ' If _Import_REST_Ornitho IsNot Nothing Then
+                        ' _Import_REST_Ornitho.WorkState = value
+                    ' End If
 
-                Case eImportTypes.XML_FlorWin
-                    If _Import_FlorWin IsNot Nothing Then
-                        _Import_FlorWin.WorkState = value
-                    End If
+                ' set aside: clsImport_FlorWin not in the build: Case eImportTypes.XML_FlorWin
+                    ' If _Import_FlorWin IsNot Nothing Then
+                        ' _Import_FlorWin.WorkState = value
+                    ' End If
 
-                Case clsEnums.eImportTypes.XML_FFH_Monitoring
-                    If _Import_FFH_Monitoring IsNot Nothing Then
-                        _Import_FFH_Monitoring.WorkState = value
-                    End If
+                ' set aside: clsImport_FFH_Monitoring not in the build: Case clsEnums.eImportTypes.XML_FFH_Monitoring
+                    ' If _Import_FFH_Monitoring IsNot Nothing Then
+                        ' _Import_FFH_Monitoring.WorkState = value
+                    ' End If
 
-                Case eImportTypes.MBFiles
-                    If _Import_MBFiles IsNot Nothing Then
-                        _Import_MBFiles.WorkState = value
-                    End If
+                ' set aside: clsImport_MBFiles not in the build: Case eImportTypes.MBFiles
+                    ' If _Import_MBFiles IsNot Nothing Then
+                        ' _Import_MBFiles.WorkState = value
+                    ' End If
 
                 Case eImportTypes.Shape_Orte
                     If _Import_Shape_Orte IsNot Nothing Then
@@ -513,20 +530,20 @@ Partial Public Class clsImport
                         _Import_FloraMV.WorkState = value
                     End If
 
-                Case eImportTypes.Excel_Beobachtungen
-                    If _Import_Excel_Beobachtungen IsNot Nothing Then
-                        _Import_Excel_Beobachtungen.WorkState = value
-                    End If
+                ' set aside: clsImport_Excel_Beobachtungen not in the build: Case eImportTypes.Excel_Beobachtungen
+                    ' If _Import_Excel_Beobachtungen IsNot Nothing Then
+                        ' _Import_Excel_Beobachtungen.WorkState = value
+                    ' End If
 
                 Case eImportTypes.Excel_Orte
                     If _Import_Excel_Orte IsNot Nothing Then
                         _Import_Excel_Orte.WorkState = value
                     End If
 
-                Case eImportTypes.FischartenKataster
-                    If _Import_FischartenKataster IsNot Nothing Then
-                        _Import_FischartenKataster.WorkState = value
-                    End If
+                ' set aside: clsImport_FischartenKataster not in the build: Case eImportTypes.FischartenKataster
+                    ' If _Import_FischartenKataster IsNot Nothing Then
+                        ' _Import_FischartenKataster.WorkState = value
+                    ' End If
 
                 Case eImportTypes.Excel_BatBase
                     If _Import_Excel_BatBase IsNot Nothing Then
@@ -536,42 +553,42 @@ Partial Public Class clsImport
                 ' These three MultiBaseCS types are separate cases with identical bodies that
                 ' all write the one shared importer, matching the combined case in the getter.
                 ' A change to one of them has to be made to all three.
-                Case eImportTypes.MBCS_File
-                    If _Import_MBCS_MultiBaseCS IsNot Nothing Then
-                        _Import_MBCS_MultiBaseCS.WorkState = value
-                    End If
-                Case eImportTypes.MBCS_MultiBaseCS_Update
-                    If _Import_MBCS_MultiBaseCS IsNot Nothing Then
-                        _Import_MBCS_MultiBaseCS.WorkState = value
-                    End If
-                Case eImportTypes.Files_MBCS_Surfaces
-                    If _Import_MBCS_MultiBaseCS IsNot Nothing Then
-                        _Import_MBCS_MultiBaseCS.WorkState = value
-                    End If
-                Case eImportTypes.Images
-                    If _Import_Images IsNot Nothing Then
-                        _Import_Images.WorkState = value
-                    End If
+                ' set aside: clsImport_MBCS_MultiBaseCS not in the build: Case eImportTypes.MBCS_File
+                    ' If _Import_MBCS_MultiBaseCS IsNot Nothing Then
+                        ' _Import_MBCS_MultiBaseCS.WorkState = value
+                    ' End If
+                ' set aside: clsImport_MBCS_MultiBaseCS not in the build: Case eImportTypes.MBCS_MultiBaseCS_Update
+                    ' If _Import_MBCS_MultiBaseCS IsNot Nothing Then
+                        ' _Import_MBCS_MultiBaseCS.WorkState = value
+                    ' End If
+                ' set aside: clsImport_MBCS_MultiBaseCS not in the build: Case eImportTypes.Files_MBCS_Surfaces
+                    ' If _Import_MBCS_MultiBaseCS IsNot Nothing Then
+                        ' _Import_MBCS_MultiBaseCS.WorkState = value
+                    ' End If
+                ' set aside: clsImport_Images not in the build: Case eImportTypes.Images
+                    ' If _Import_Images IsNot Nothing Then
+                        ' _Import_Images.WorkState = value
+                    ' End If
 
                 ' Shares the importer with Files_Excel_Beobachtungen, so setting either type
                 ' changes the same state.
-                Case eImportTypes.Files_Excel_Beobachtungen_Umwelt
-                    If _Import_Excel_Beobachtungen IsNot Nothing Then
-                        _Import_Excel_Beobachtungen.WorkState = value
-                    End If
-                Case eImportTypes.MBREF_Referenzlistenupdate
-                    If _Import_MBRef IsNot Nothing Then
-                        _Import_MBRef.WorkState = value
-                    End If
-                Case eImportTypes.WinArt
-                    If _Import_WinArt IsNot Nothing Then
-                        _Import_WinArt.WorkState = value
-                    End If
+                ' set aside: clsImport_Excel_Beobachtungen not in the build: Case eImportTypes.Files_Excel_Beobachtungen_Umwelt
+                    ' If _Import_Excel_Beobachtungen IsNot Nothing Then
+                        ' _Import_Excel_Beobachtungen.WorkState = value
+                    ' End If
+                ' set aside: clsImport_MBRef_Referenzlistenupdate not in the build: Case eImportTypes.MBREF_Referenzlistenupdate
+                    ' If _Import_MBRef IsNot Nothing Then
+                        ' _Import_MBRef.WorkState = value
+                    ' End If
+                ' set aside: clsImport_WinArt not in the build: Case eImportTypes.WinArt
+                    ' If _Import_WinArt IsNot Nothing Then
+                        ' _Import_WinArt.WorkState = value
+                    ' End If
 
-                Case eImportTypes.Insectis
-                    If _Import_Insectis IsNot Nothing Then
-                        _Import_Insectis.WorkState = value
-                    End If
+                ' set aside: clsImport_Insectis not in the build: Case eImportTypes.Insectis
+                    ' If _Import_Insectis IsNot Nothing Then
+                        ' _Import_Insectis.WorkState = value
+                    ' End If
 
                 Case eImportTypes.MBCS_Cloud
                     If _Import_Cloud IsNot Nothing Then
@@ -583,28 +600,28 @@ Partial Public Class clsImport
                         _Import_REST_Naturgucker.WorkState = value
                     End If
 
-                Case eImportTypes.REST_Artenfinder
-                    If _Import_REST_Artenfinder IsNot Nothing Then
-                        _Import_REST_Artenfinder.WorkState = value
-                    End If
+                ' set aside: clsImport_REST_Artenfinder not in the build: Case eImportTypes.REST_Artenfinder
+                    ' If _Import_REST_Artenfinder IsNot Nothing Then
+                        ' _Import_REST_Artenfinder.WorkState = value
+                    ' End If
 
                 Case eImportTypes.REST_Werbeo
                     If _Import_REST_Werbeo IsNot Nothing Then
                         _Import_REST_Werbeo.WorkState = value
                     End If
 
-                Case eImportTypes.REST_InSax
-                    If _Import_REST_InSax IsNot Nothing Then
-                        _Import_REST_InSax.WorkState = value
-                    End If
+                ' set aside: clsImport_REST_InSax not in the build: Case eImportTypes.REST_InSax
+                    ' If _Import_REST_InSax IsNot Nothing Then
+                        ' _Import_REST_InSax.WorkState = value
+                    ' End If
 
                 ' Writes the same importer as the Rest_Ornitho case above.
-                Case eImportTypes.WinArt
-                    If _Import_REST_Ornitho IsNot Nothing Then
-                        _Import_REST_Ornitho.WorkState = value
-                    End If
+                ' set aside: clsImport_REST_Ornitho not in the build: Case eImportTypes.WinArt
+                    ' If _Import_REST_Ornitho IsNot Nothing Then
+                        ' _Import_REST_Ornitho.WorkState = value
+                    ' End If
 
-                Case eImportTypes.Rest_Helpers
+                Case eImportTypes.Tables
                     If _Import_Table IsNot Nothing Then
                         _Import_Table.WorkState = value
                     End If
@@ -631,35 +648,35 @@ Partial Public Class clsImport
             ' this value must guard against zero.
             Select Case Type
 
-                Case eImportTypes.Biofliege
-                    If _Import_Biofliege Is Nothing Then
-                        Return 0
-                    End If
-                    Return _Import_Biofliege.NumToWork
+                ' set aside: clsImport_Biofliege not in the build: Case eImportTypes.Biofliege
+                    ' If _Import_Biofliege Is Nothing Then
+                        ' Return 0
+                    ' End If
+                    ' Return _Import_Biofliege.NumToWork
 
-                Case eImportTypes.FFH_Monitoring_MDB
-                    If _Import_FFH_Monitoring_MDB Is Nothing Then
-                        Return 0
-                    End If
-                    Return _Import_FFH_Monitoring_MDB.NumToWork
+                ' set aside: clsImport_FFH_Monitoring_MDB not in the build: Case eImportTypes.FFH_Monitoring_MDB
+                    ' If _Import_FFH_Monitoring_MDB Is Nothing Then
+                        ' Return 0
+                    ' End If
+                    ' Return _Import_FFH_Monitoring_MDB.NumToWork
 
-                Case eImportTypes.XML_FlorWin
-                    If _Import_FlorWin Is Nothing Then
-                        Return 0
-                    End If
-                    Return _Import_FlorWin.NumToWork
+                ' set aside: clsImport_FlorWin not in the build: Case eImportTypes.XML_FlorWin
+                    ' If _Import_FlorWin Is Nothing Then
+                        ' Return 0
+                    ' End If
+                    ' Return _Import_FlorWin.NumToWork
 
-                Case clsEnums.eImportTypes.XML_FFH_Monitoring
-                    If _Import_FFH_Monitoring Is Nothing Then
-                        Return 0
-                    End If
-                    Return _Import_FFH_Monitoring.NumToWork
+                ' set aside: clsImport_FFH_Monitoring not in the build: Case clsEnums.eImportTypes.XML_FFH_Monitoring
+                    ' If _Import_FFH_Monitoring Is Nothing Then
+                        ' Return 0
+                    ' End If
+                    ' Return _Import_FFH_Monitoring.NumToWork
 
-                Case eImportTypes.MBFiles
-                    If _Import_MBFiles Is Nothing Then
-                        Return 0
-                    End If
-                    Return _Import_MBFiles.NumToWork
+                ' set aside: clsImport_MBFiles not in the build: Case eImportTypes.MBFiles
+                    ' If _Import_MBFiles Is Nothing Then
+                        ' Return 0
+                    ' End If
+                    ' Return _Import_MBFiles.NumToWork
 
                 Case eImportTypes.Shape_Orte
                     If _Import_Shape_Orte Is Nothing Then
@@ -673,11 +690,11 @@ Partial Public Class clsImport
                     End If
                     Return _Import_FloraMV.NumToWork
 
-                Case eImportTypes.Excel_Beobachtungen, eImportTypes.Files_Excel_Beobachtungen_Umwelt
-                    If _Import_Excel_Beobachtungen Is Nothing Then
-                        Return 0
-                    End If
-                    Return _Import_Excel_Beobachtungen.NumToWork
+                ' set aside: clsImport_Excel_Beobachtungen not in the build: Case eImportTypes.Excel_Beobachtungen, eImportTypes.Files_Excel_Beobachtungen_Umwelt
+                    ' If _Import_Excel_Beobachtungen Is Nothing Then
+                        ' Return 0
+                    ' End If
+                    ' Return _Import_Excel_Beobachtungen.NumToWork
 
                 Case eImportTypes.Excel_Orte
                     If _Import_Excel_Orte Is Nothing Then
@@ -685,11 +702,11 @@ Partial Public Class clsImport
                     End If
                     Return _Import_Excel_Orte.NumToWork
 
-                Case eImportTypes.FischartenKataster
-                    If _Import_FischartenKataster Is Nothing Then
-                        Return 0
-                    End If
-                    Return _Import_FischartenKataster.NumToWork
+                ' set aside: clsImport_FischartenKataster not in the build: Case eImportTypes.FischartenKataster
+                    ' If _Import_FischartenKataster Is Nothing Then
+                        ' Return 0
+                    ' End If
+                    ' Return _Import_FischartenKataster.NumToWork
 
                 Case eImportTypes.Excel_BatBase
                     If _Import_Excel_BatBase Is Nothing Then
@@ -697,29 +714,29 @@ Partial Public Class clsImport
                     End If
                     Return _Import_Excel_BatBase.NumToWork
 
-                Case eImportTypes.Images
-                    If _Import_Images Is Nothing Then
-                        Return 0
-                    End If
-                    Return _Import_Images.NumToWork
+                ' set aside: clsImport_Images not in the build: Case eImportTypes.Images
+                    ' If _Import_Images Is Nothing Then
+                        ' Return 0
+                    ' End If
+                    ' Return _Import_Images.NumToWork
 
-                Case eImportTypes.MBREF_Referenzlistenupdate
-                    If _Import_MBRef Is Nothing Then
-                        Return 0
-                    End If
-                    Return _Import_MBRef.NumToWork
+                ' set aside: clsImport_MBRef_Referenzlistenupdate not in the build: Case eImportTypes.MBREF_Referenzlistenupdate
+                    ' If _Import_MBRef Is Nothing Then
+                        ' Return 0
+                    ' End If
+                    ' Return _Import_MBRef.NumToWork
 
-                Case eImportTypes.WinArt
-                    If _Import_WinArt Is Nothing Then
-                        Return 0
-                    End If
-                    Return _Import_WinArt.NumToWork
+                ' set aside: clsImport_WinArt not in the build: Case eImportTypes.WinArt
+                    ' If _Import_WinArt Is Nothing Then
+                        ' Return 0
+                    ' End If
+                    ' Return _Import_WinArt.NumToWork
 
-                Case eImportTypes.Insectis
-                    If _Import_Insectis Is Nothing Then
-                        Return 0
-                    End If
-                    Return _Import_Insectis.NumToWork
+                ' set aside: clsImport_Insectis not in the build: Case eImportTypes.Insectis
+                    ' If _Import_Insectis Is Nothing Then
+                        ' Return 0
+                    ' End If
+                    ' Return _Import_Insectis.NumToWork
 
                 Case eImportTypes.REST_Naturgucker
                     If _Import_REST_Naturgucker Is Nothing Then
@@ -727,11 +744,11 @@ Partial Public Class clsImport
                     End If
                     Return _Import_REST_Naturgucker.NumToWork
 
-                Case eImportTypes.REST_Artenfinder
-                    If _Import_REST_Artenfinder Is Nothing Then
-                        Return 0
-                    End If
-                    Return _Import_REST_Artenfinder.NumToWork
+                ' set aside: clsImport_REST_Artenfinder not in the build: Case eImportTypes.REST_Artenfinder
+                    ' If _Import_REST_Artenfinder Is Nothing Then
+                        ' Return 0
+                    ' End If
+                    ' Return _Import_REST_Artenfinder.NumToWork
 
                 Case eImportTypes.REST_Werbeo
                     If _Import_REST_Werbeo Is Nothing Then
@@ -739,11 +756,11 @@ Partial Public Class clsImport
                     End If
                     Return _Import_REST_Werbeo.NumToWork
 
-                Case eImportTypes.REST_InSax
-                    If _Import_REST_InSax Is Nothing Then
-                        Return 0
-                    End If
-                    Return _Import_REST_InSax.NumToWork
+                ' set aside: clsImport_REST_InSax not in the build: Case eImportTypes.REST_InSax
+                    ' If _Import_REST_InSax Is Nothing Then
+                        ' Return 0
+                    ' End If
+                    ' Return _Import_REST_InSax.NumToWork
 
                 Case eImportTypes.MBCS_Cloud
                     If _Import_Cloud Is Nothing Then
@@ -752,13 +769,13 @@ Partial Public Class clsImport
                     Return _Import_Cloud.NumToWork
 
 
-                Case eImportTypes.WinArt, eImportTypes.REST_Ornitho
-                    If _Import_REST_Ornitho Is Nothing Then
-                        Return 0
-                    End If
-                    Return _Import_REST_Ornitho.NumToWork
+                ' set aside: clsImport_REST_Ornitho not in the build: Case eImportTypes.WinArt, eImportTypes.REST_Ornitho
+                    ' If _Import_REST_Ornitho Is Nothing Then
+                        ' Return 0
+                    ' End If
+                    ' Return _Import_REST_Ornitho.NumToWork
 
-                Case eImportTypes.Rest_Helpers
+                Case eImportTypes.Tables
                     If _Import_Table Is Nothing Then
                         Return 0
                     End If
@@ -793,37 +810,37 @@ Partial Public Class clsImport
             ' has no case. Types that share an importer report the same count.
             Select Case Type
 
-                Case eImportTypes.Biofliege
-                    If _Import_Biofliege Is Nothing Then
-                        Return 0
-                    End If
-                    Return _Import_Biofliege.NumWorkDone
+                ' set aside: clsImport_Biofliege not in the build: Case eImportTypes.Biofliege
+                    ' If _Import_Biofliege Is Nothing Then
+                        ' Return 0
+                    ' End If
+                    ' Return _Import_Biofliege.NumWorkDone
 
 
-                Case eImportTypes.FFH_Monitoring_MDB
-                    If _Import_FFH_Monitoring_MDB Is Nothing Then
-                        Return 0
-                    End If
-                    Return _Import_FFH_Monitoring_MDB.NumWorkDone
+                ' set aside: clsImport_FFH_Monitoring_MDB not in the build: Case eImportTypes.FFH_Monitoring_MDB
+                    ' If _Import_FFH_Monitoring_MDB Is Nothing Then
+                        ' Return 0
+                    ' End If
+                    ' Return _Import_FFH_Monitoring_MDB.NumWorkDone
 
 
-                Case eImportTypes.XML_FlorWin
-                    If _Import_FlorWin Is Nothing Then
-                        Return 0
-                    End If
-                    Return _Import_FlorWin.NumWorkDone
+                ' set aside: clsImport_FlorWin not in the build: Case eImportTypes.XML_FlorWin
+                    ' If _Import_FlorWin Is Nothing Then
+                        ' Return 0
+                    ' End If
+                    ' Return _Import_FlorWin.NumWorkDone
 
-                Case clsEnums.eImportTypes.XML_FFH_Monitoring
-                    If _Import_FFH_Monitoring Is Nothing Then
-                        Return 0
-                    End If
-                    Return _Import_FFH_Monitoring.NumWorkDone
+                ' set aside: clsImport_FFH_Monitoring not in the build: Case clsEnums.eImportTypes.XML_FFH_Monitoring
+                    ' If _Import_FFH_Monitoring Is Nothing Then
+                        ' Return 0
+                    ' End If
+                    ' Return _Import_FFH_Monitoring.NumWorkDone
 
-                Case eImportTypes.MBFiles
-                    If _Import_MBFiles Is Nothing Then
-                        Return 0
-                    End If
-                    Return _Import_MBFiles.NumWorkDone
+                ' set aside: clsImport_MBFiles not in the build: Case eImportTypes.MBFiles
+                    ' If _Import_MBFiles Is Nothing Then
+                        ' Return 0
+                    ' End If
+                    ' Return _Import_MBFiles.NumWorkDone
 
                 Case eImportTypes.Shape_Orte
                     If _Import_Shape_Orte Is Nothing Then
@@ -845,23 +862,23 @@ Partial Public Class clsImport
 
                 ' This case and the next one read the same importer. They are handled
                 ' separately but return identical values.
-                Case eImportTypes.Excel_Beobachtungen
-                    If _Import_Excel_Beobachtungen Is Nothing Then
-                        Return 0
-                    End If
-                    Return _Import_Excel_Beobachtungen.NumWorkDone
+                ' set aside: clsImport_Excel_Beobachtungen not in the build: Case eImportTypes.Excel_Beobachtungen
+                    ' If _Import_Excel_Beobachtungen Is Nothing Then
+                        ' Return 0
+                    ' End If
+                    ' Return _Import_Excel_Beobachtungen.NumWorkDone
 
-                Case eImportTypes.Files_Excel_Beobachtungen_Umwelt
-                    If _Import_Excel_Beobachtungen Is Nothing Then
-                        Return 0
-                    End If
-                    Return _Import_Excel_Beobachtungen.NumWorkDone
+                ' set aside: clsImport_Excel_Beobachtungen not in the build: Case eImportTypes.Files_Excel_Beobachtungen_Umwelt
+                    ' If _Import_Excel_Beobachtungen Is Nothing Then
+                        ' Return 0
+                    ' End If
+                    ' Return _Import_Excel_Beobachtungen.NumWorkDone
 
-                Case eImportTypes.FischartenKataster
-                    If _Import_FischartenKataster Is Nothing Then
-                        Return 0
-                    End If
-                    Return _Import_FischartenKataster.NumWorkDone
+                ' set aside: clsImport_FischartenKataster not in the build: Case eImportTypes.FischartenKataster
+                    ' If _Import_FischartenKataster Is Nothing Then
+                        ' Return 0
+                    ' End If
+                    ' Return _Import_FischartenKataster.NumWorkDone
 
                 Case eImportTypes.Excel_BatBase
                     If _Import_Excel_BatBase Is Nothing Then
@@ -869,29 +886,29 @@ Partial Public Class clsImport
                     End If
                     Return _Import_Excel_BatBase.NumWorkDone
 
-                Case eImportTypes.Images
-                    If _Import_Images Is Nothing Then
-                        Return 0
-                    End If
-                    Return _Import_Images.NumWorkDone
+                ' set aside: clsImport_Images not in the build: Case eImportTypes.Images
+                    ' If _Import_Images Is Nothing Then
+                        ' Return 0
+                    ' End If
+                    ' Return _Import_Images.NumWorkDone
 
-                Case eImportTypes.MBREF_Referenzlistenupdate
-                    If _Import_MBRef Is Nothing Then
-                        Return 0
-                    End If
-                    Return _Import_MBRef.NumWorkDone
+                ' set aside: clsImport_MBRef_Referenzlistenupdate not in the build: Case eImportTypes.MBREF_Referenzlistenupdate
+                    ' If _Import_MBRef Is Nothing Then
+                        ' Return 0
+                    ' End If
+                    ' Return _Import_MBRef.NumWorkDone
 
-                Case eImportTypes.WinArt
-                    If _Import_WinArt Is Nothing Then
-                        Return 0
-                    End If
-                    Return _Import_WinArt.NumWorkDone
+                ' set aside: clsImport_WinArt not in the build: Case eImportTypes.WinArt
+                    ' If _Import_WinArt Is Nothing Then
+                        ' Return 0
+                    ' End If
+                    ' Return _Import_WinArt.NumWorkDone
 
-                Case eImportTypes.Insectis
-                    If _Import_Insectis Is Nothing Then
-                        Return 0
-                    End If
-                    Return _Import_Insectis.NumWorkDone
+                ' set aside: clsImport_Insectis not in the build: Case eImportTypes.Insectis
+                    ' If _Import_Insectis Is Nothing Then
+                        ' Return 0
+                    ' End If
+                    ' Return _Import_Insectis.NumWorkDone
 
                 Case eImportTypes.REST_Naturgucker
                     If _Import_REST_Naturgucker Is Nothing Then
@@ -899,11 +916,11 @@ Partial Public Class clsImport
                     End If
                     Return _Import_REST_Naturgucker.NumWorkDone
 
-                Case eImportTypes.REST_Artenfinder
-                    If _Import_REST_Artenfinder Is Nothing Then
-                        Return 0
-                    End If
-                    Return _Import_REST_Artenfinder.NumWorkDone
+                ' set aside: clsImport_REST_Artenfinder not in the build: Case eImportTypes.REST_Artenfinder
+                    ' If _Import_REST_Artenfinder Is Nothing Then
+                        ' Return 0
+                    ' End If
+                    ' Return _Import_REST_Artenfinder.NumWorkDone
 
                 Case eImportTypes.REST_Werbeo
                     If _Import_REST_Werbeo Is Nothing Then
@@ -911,19 +928,19 @@ Partial Public Class clsImport
                     End If
                     Return _Import_REST_Werbeo.NumWorkDone
 
-                Case eImportTypes.REST_InSax
-                    If _Import_REST_InSax Is Nothing Then
-                        Return 0
-                    End If
-                    Return _Import_REST_InSax.NumWorkDone
+                ' set aside: clsImport_REST_InSax not in the build: Case eImportTypes.REST_InSax
+                    ' If _Import_REST_InSax Is Nothing Then
+                        ' Return 0
+                    ' End If
+                    ' Return _Import_REST_InSax.NumWorkDone
 
-                Case eImportTypes.WinArt, eImportTypes.REST_Ornitho
-                    If _Import_REST_Ornitho Is Nothing Then
-                        Return 0
-                    End If
-                    Return _Import_REST_Ornitho.NumWorkDone
+                ' set aside: clsImport_REST_Ornitho not in the build: Case eImportTypes.WinArt, eImportTypes.REST_Ornitho
+                    ' If _Import_REST_Ornitho Is Nothing Then
+                        ' Return 0
+                    ' End If
+                    ' Return _Import_REST_Ornitho.NumWorkDone
 
-                Case eImportTypes.Rest_Helpers
+                Case eImportTypes.Tables
                     If _Import_Table Is Nothing Then
                         Return 0
                     End If
@@ -944,7 +961,7 @@ Partial Public Class clsImport
                     ' Cloud progress is derived from the observation counters: 40 updated plus
                     ' 60 inserted observations report 100. Counters of other tables are not
                     ' added to this figure.
-                    Return _Import_Cloud.Counter_Updated(clsTables.eTables.Observations) + _Import_Cloud.Counter_Inserted(clsTables.eTables.Observations)
+                    Return _Import_Cloud.Counter_Updated(clsTables.eTables.tblDaten) + _Import_Cloud.Counter_Inserted(clsTables.eTables.tblDaten)
 
                 Case Else
                     Return 0

@@ -28,19 +28,19 @@ Partial Public Class clsImport
                    If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(FieldValue.Trim) = False Then Return ""
                    Return Application.NetObjects.ArtData.ArtData(CInt(FieldValue.Trim)).DisplayText
                Case "ID_Qualitaet".ToLower
-                   Return Application.NetObjects.MemoryData.GetValue(BaseClasses.clsMemoryData.eMemoryDataType.DatenQualitaet, FieldValue)
+                   Return Application.NetObjects.MemoryData.GetValue(BaseClasses.clsMemoryData.eMemoryDataType.Qualitaet, FieldValue)
                Case "ID_Verhalten".ToLower
                    Return Application.NetObjects.MemoryData.GetValue(BaseClasses.clsMemoryData.eMemoryDataType.Verhalten, FieldValue)
                Case "ID_Reproduktion".ToLower
                    Return Application.NetObjects.MemoryData.GetValue(BaseClasses.clsMemoryData.eMemoryDataType.Reproduktion, FieldValue)
                Case "ID_Alter".ToLower
-                   Return Application.NetObjects.MemoryData.GetValue(BaseClasses.clsMemoryData.eMemoryDataType.FundAlter, FieldValue)
+                   Return Application.NetObjects.MemoryData.GetValue(BaseClasses.clsMemoryData.eMemoryDataType.Alter, FieldValue)
                Case "ID_FundTyp".ToLower
                    Return Application.NetObjects.MemoryData.GetValue(BaseClasses.clsMemoryData.eMemoryDataType.FundTyp, FieldValue)
                Case "ID_GenauigkeitDatum".ToLower
-                   Return Application.NetObjects.MemoryData.GetValue(BaseClasses.clsMemoryData.eMemoryDataType.GenauigkeitBeobachtungszeitpunkt, FieldValue)
+                   Return Application.NetObjects.MemoryData.GetValue(BaseClasses.clsMemoryData.eMemoryDataType.GenauigkeitDatum, FieldValue)
                Case "ID_GenauigkeitAnzahl".ToLower
-                   Return Application.NetObjects.MemoryData.GetValue(BaseClasses.clsMemoryData.eMemoryDataType.GenauigkeitIndividuenanzahl, FieldValue)
+                   Return Application.NetObjects.MemoryData.GetValue(BaseClasses.clsMemoryData.eMemoryDataType.GenauigkeitAnzahl, FieldValue)
                Case "ID_Nachweissicherheit".ToLower
                    Return Application.NetObjects.MemoryData.GetValue(BaseClasses.clsMemoryData.eMemoryDataType.NachweisSicherheit, FieldValue)
                Case "GUID_Beobachter".ToLower, _
@@ -50,7 +50,7 @@ Partial Public Class clsImport
                     "GUID_Betreuer".ToLower, _
                     "GUID_Bearbeiter".ToLower, _
                     "GUID_GeprueftVon".ToLower
-                   myTextValue = Application.NetObjects.MemoryData.GetValue(BaseClasses.clsMemoryData.eMemoryDataType.Personendaten, FieldValue)
+                   myTextValue = Application.NetObjects.MemoryData.GetValue(BaseClasses.clsMemoryData.eMemoryDataType.Beobachter, FieldValue)
                    ' For person and other GUID fields, a blank lookup result falls back to the
                    ' stored GUID, so unresolved references stay visible for review. The ID_
                    ' lookups above have no such fallback and return GetValue's result as it is.
@@ -63,12 +63,12 @@ Partial Public Class clsImport
                    Return myTextValue
 
                Case "GUID_Sammlung".ToLower
-                   myTextValue = Application.NetObjects.MemoryData.GetValue(BaseClasses.clsMemoryData.eMemoryDataType.Bildquelle, FieldValue)
+                   myTextValue = Application.NetObjects.MemoryData.GetValue(BaseClasses.clsMemoryData.eMemoryDataType.Sammlung, FieldValue)
                    If myTextValue.Trim = "" Then myTextValue = FieldValue
                    Return myTextValue
 
                Case "GUID_Herkunft".ToLower
-                   myTextValue = Application.NetObjects.MemoryData.GetValue(BaseClasses.clsMemoryData.eMemoryDataType.BildAuspraegung, FieldValue)
+                   myTextValue = Application.NetObjects.MemoryData.GetValue(BaseClasses.clsMemoryData.eMemoryDataType.Herkunft, FieldValue)
                    If myTextValue.Trim = "" Then myTextValue = FieldValue
                    Return myTextValue
 

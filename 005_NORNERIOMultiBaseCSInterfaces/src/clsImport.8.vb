@@ -23,33 +23,34 @@ Partial Public Class clsImport
 
             Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.MBCS_Datenkonverter
 
+                Application.BusyEnd("Import")
                 Return False
 
-            Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.DarwinCore
+            ' set aside: Assistents.frmAssiImportDarwinCore not in the build: Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.DarwinCore
 
-                Dim ass As New Assistents.frmAssiImportDarwinCore(Application)
-                With ass
-                    If .ShowDialog(Application.System.MainWindow) = DialogResult.OK Then
+                ' Dim ass As New Assistents.frmAssiImportDarwinCore(Application)
+                ' With ass
+                    ' If .ShowDialog(Application.System.MainWindow) = DialogResult.OK Then
 
-                        Properties_Import_DarwinCore.Datatable_MultiMedia = .Datatable_MultiMedia
-                        Properties_Import_DarwinCore.DataTable_Occurrence = .DataTable_Occurrence
-                        Properties_Import_DarwinCore.FieldMapping = .FieldMapping
-                        Properties_Import_DarwinCore.ValueMapping = .ValueMapping
-                        Properties_Import_DarwinCore.FieldName_Art = .FieldName_Art
-                        Properties_Import_DarwinCore.FieldName_ID = .Datatable_Occurrence_IDFieldName
-                        Properties_Import_DarwinCore.UserFields = .UserFields
+                        ' Properties_Import_DarwinCore.Datatable_MultiMedia = .Datatable_MultiMedia
+                        ' Properties_Import_DarwinCore.DataTable_Occurrence = .DataTable_Occurrence
+                        ' Properties_Import_DarwinCore.FieldMapping = .FieldMapping
+                        ' Properties_Import_DarwinCore.ValueMapping = .ValueMapping
+                        ' Properties_Import_DarwinCore.FieldName_Art = .FieldName_Art
+                        ' Properties_Import_DarwinCore.FieldName_ID = .Datatable_Occurrence_IDFieldName
+                        ' Properties_Import_DarwinCore.UserFields = .UserFields
 
-                        FileName = .FileName
+                        ' FileName = .FileName
 
-                        Return True
+                        ' Return True
 
-                    Else
-                        Application.BusyEnd("Import")
-                        Return False
+                    ' Else
+                        ' Application.BusyEnd("Import")
+                        ' Return False
 
-                    End If
+                    ' End If
 
-                End With
+                ' End With
 
 
             Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.Biofliege
@@ -92,49 +93,49 @@ Partial Public Class clsImport
 
                 End With
 
-            Case BaseClasses.clsEnums.eImportTypes.FILE_Beobachtungen
+            ' set aside: Assistents.frmAssiImportFileBeobachtungen not in the build: Case BaseClasses.clsEnums.eImportTypes.FILE_Beobachtungen
 
-                Dim ass As New Assistents.frmAssiImportFileBeobachtungen(Application)
-                With ass
-                    If .ShowDialog(Application.System.MainWindow) = DialogResult.OK Then
+                ' Dim ass As New Assistents.frmAssiImportFileBeobachtungen(Application)
+                ' With ass
+                    ' If .ShowDialog(Application.System.MainWindow) = DialogResult.OK Then
 
-                        _FileName = .Filename
+                        ' _FileName = .Filename
 
-                        Properties_Import_File_Beobachtungen.CreateOrtszuordnung = .CreateOrtszuordnung
-                        Properties_Import_File_Beobachtungen.FieldMapping = .FieldMapping
-                        Properties_Import_File_Beobachtungen.ValueMapping = .ValueMapping
-                        Properties_Import_File_Beobachtungen.FieldName_EPSG = .FieldName_EPSG
-                        Properties_Import_File_Beobachtungen.FieldName_MTB = .FieldName_MTB
-                        Properties_Import_File_Beobachtungen.FieldName_MTBQ = .FieldName_MTBQ
-                        Properties_Import_File_Beobachtungen.FieldName_Raster = .FieldName_Raster
-                        Properties_Import_File_Beobachtungen.FieldName_Toleranz = .FieldName_Toleranz
-                        Properties_Import_File_Beobachtungen.FieldName_X = .FieldName_X
-                        Properties_Import_File_Beobachtungen.FieldName_Y = .FieldName_Y
-                        Properties_Import_File_Beobachtungen.FieldName_Biotop = .FieldName_Biotop
-                        Properties_Import_File_Beobachtungen.FieldName_GUID_Ort = .FieldName_GUID_Ort
-                        Properties_Import_File_Beobachtungen.FieldName_Hoehe = .FieldName_Hoehe
-                        Properties_Import_File_Beobachtungen.FieldName_Ortsbezeichnung = .FieldName_Ortsbezeichnung
-                        Properties_Import_File_Beobachtungen.FieldName_OrtsbezeichnungZusatz = .FieldName_OrtsbezeichnungZusatz
-                        Properties_Import_File_Beobachtungen.FieldName_Region = .FieldName_Region
-                        Properties_Import_File_Beobachtungen.Import_DataTable = .Import_DataTable
-                        Properties_Import_File_Beobachtungen.Import_Features = .Import_Features
-                        Properties_Import_File_Beobachtungen.Standard_EPSG = .Standard_EPSG
-                        Properties_Import_File_Beobachtungen.Standard_ID_Toleranz = .Standard_ID_Toleranz
-                        Properties_Import_File_Beobachtungen.TableName = .TableName
-                        Properties_Import_File_Beobachtungen.EscapeOptimizeBeobachterNames = .EscapeOptimizeBeobachterNames
-                        ' Set to True whatever the dialog holds, so items without coordinates are
-                        ' imported as well.
-                        Properties_Import_File_Beobachtungen.ImportItemsWithoutCoords = True
+                        ' Properties_Import_File_Beobachtungen.CreateOrtszuordnung = .CreateOrtszuordnung
+                        ' Properties_Import_File_Beobachtungen.FieldMapping = .FieldMapping
+                        ' Properties_Import_File_Beobachtungen.ValueMapping = .ValueMapping
+                        ' Properties_Import_File_Beobachtungen.FieldName_EPSG = .FieldName_EPSG
+                        ' Properties_Import_File_Beobachtungen.FieldName_MTB = .FieldName_MTB
+                        ' Properties_Import_File_Beobachtungen.FieldName_MTBQ = .FieldName_MTBQ
+                        ' Properties_Import_File_Beobachtungen.FieldName_Raster = .FieldName_Raster
+                        ' Properties_Import_File_Beobachtungen.FieldName_Toleranz = .FieldName_Toleranz
+                        ' Properties_Import_File_Beobachtungen.FieldName_X = .FieldName_X
+                        ' Properties_Import_File_Beobachtungen.FieldName_Y = .FieldName_Y
+                        ' Properties_Import_File_Beobachtungen.FieldName_Biotop = .FieldName_Biotop
+                        ' Properties_Import_File_Beobachtungen.FieldName_GUID_Ort = .FieldName_GUID_Ort
+                        ' Properties_Import_File_Beobachtungen.FieldName_Hoehe = .FieldName_Hoehe
+                        ' Properties_Import_File_Beobachtungen.FieldName_Ortsbezeichnung = .FieldName_Ortsbezeichnung
+                        ' Properties_Import_File_Beobachtungen.FieldName_OrtsbezeichnungZusatz = .FieldName_OrtsbezeichnungZusatz
+                        ' Properties_Import_File_Beobachtungen.FieldName_Region = .FieldName_Region
+                        ' Properties_Import_File_Beobachtungen.Import_DataTable = .Import_DataTable
+                        ' Properties_Import_File_Beobachtungen.Import_Features = .Import_Features
+                        ' Properties_Import_File_Beobachtungen.Standard_EPSG = .Standard_EPSG
+                        ' Properties_Import_File_Beobachtungen.Standard_ID_Toleranz = .Standard_ID_Toleranz
+                        ' Properties_Import_File_Beobachtungen.TableName = .TableName
+                        ' Properties_Import_File_Beobachtungen.EscapeOptimizeBeobachterNames = .EscapeOptimizeBeobachterNames
+                        ' ' Set to True whatever the dialog holds, so items without coordinates are
+                        ' ' imported as well.
+                        ' Properties_Import_File_Beobachtungen.ImportItemsWithoutCoords = True
 
-                        Return True
+                        ' Return True
 
-                    Else
-                        Application.BusyEnd("Import")
-                        Return False
+                    ' Else
+                        ' Application.BusyEnd("Import")
+                        ' Return False
 
-                    End If
+                    ' End If
 
-                End With
+                ' End With
 
 
             Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.FischartenKataster
@@ -276,7 +277,7 @@ Partial Public Class clsImport
 
                         Properties_Import_MBCS_MultiBaseCS.CheckTargetDBEmpty = .CheckTargetDBEmpty
 
-                        Properties_Import_MBCS_MultiBaseCS.NoChangedGUIDHerkunft = .NoChangedGUIDHerkunft
+                        ' set aside: Assistents.DevEx.frmAssiImportMBCS has no NoChangedGUIDHerkunft: Properties_Import_MBCS_MultiBaseCS.NoChangedGUIDHerkunft = .NoChangedGUIDHerkunft
                         Properties_Import_MBCS_MultiBaseCS.UsedAtlas = .UsedAtlas
                         Properties_Import_MBCS_MultiBaseCS.UsedBeobachter = .UsedBeobachter
                         Properties_Import_MBCS_MultiBaseCS.UsedHerkunft = .UsedHerkunft
@@ -327,26 +328,26 @@ Partial Public Class clsImport
                 End With
 
 
-            Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.WinArt
+            ' set aside: Assistents.frmAssiImportWinArt not in the build: Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.WinArt
 
-                Dim ass As New Assistents.frmAssiImportWinArt(Application)
-                With ass
-                    If .ShowDialog(Application.System.MainWindow) = DialogResult.OK Then
+                ' Dim ass As New Assistents.frmAssiImportWinArt(Application)
+                ' With ass
+                    ' If .ShowDialog(Application.System.MainWindow) = DialogResult.OK Then
 
-                        Properties_Import_WinArt.Files = .Files
-                        Properties_Import_WinArt.ID_Kategorie = .ID_Kategorie
-                        Properties_Import_WinArt.GUID_Herkunft = .GUID_Herkunft
-                        Properties_Import_WinArt.Herkunft = .Herkunft_Text
-                        Properties_Import_WinArt.ImportMode = .ImportMode
-                        Return True
+                        ' Properties_Import_WinArt.Files = .Files
+                        ' Properties_Import_WinArt.ID_Kategorie = .ID_Kategorie
+                        ' Properties_Import_WinArt.GUID_Herkunft = .GUID_Herkunft
+                        ' Properties_Import_WinArt.Herkunft = .Herkunft_Text
+                        ' Properties_Import_WinArt.ImportMode = .ImportMode
+                        ' Return True
 
-                    Else
-                        Application.BusyEnd("Import")
-                        Return False
+                    ' Else
+                        ' Application.BusyEnd("Import")
+                        ' Return False
 
-                    End If
+                    ' End If
 
-                End With
+                ' End With
 
 
             Case BaseClasses.clsEnums.eImportTypes.Insectis
@@ -412,36 +413,36 @@ Partial Public Class clsImport
 
                 End With
 
-            Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.REST_Naturgucker
+            ' set aside: Assistents.DevEx.frmAssiImportNaturgucker not in the build: Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.REST_Naturgucker
 
-                Dim ass As New Assistents.DevEx.frmAssiImportNaturgucker(Application)
-                With ass
-                    If .ShowDialog(Application.System.MainWindow) = DialogResult.OK Then
+                ' Dim ass As New Assistents.DevEx.frmAssiImportNaturgucker(Application)
+                ' With ass
+                    ' If .ShowDialog(Application.System.MainWindow) = DialogResult.OK Then
 
-                        Properties_Import_Naturgucker.PasswordMD5 = .PasswordMD5
-                        Properties_Import_Naturgucker.EMailAdresse = .EMailAdresse
-                        Properties_Import_Naturgucker.EndDatum = .EndDatum
-                        Properties_Import_Naturgucker.StartDatum = .StartDatum
-                        Properties_Import_Naturgucker.GUID_Beobachter = .GUID_Beobachter
-                        Properties_Import_Naturgucker.GUID_Herkunft = .GUID_Herkunft
-                        Properties_Import_Naturgucker.OnlyArten = .OnlyArten
-                        Properties_Import_Naturgucker.OnlyProtectedArten = .OnlyProtectedArten
-                        Properties_Import_Naturgucker.OnlyWithCoords = .OnlyWithCoords
-                        Properties_Import_Naturgucker.OnlyUserData = .OnlyEigeneDaten
+                        ' Properties_Import_Naturgucker.PasswordMD5 = .PasswordMD5
+                        ' Properties_Import_Naturgucker.EMailAdresse = .EMailAdresse
+                        ' Properties_Import_Naturgucker.EndDatum = .EndDatum
+                        ' Properties_Import_Naturgucker.StartDatum = .StartDatum
+                        ' Properties_Import_Naturgucker.GUID_Beobachter = .GUID_Beobachter
+                        ' Properties_Import_Naturgucker.GUID_Herkunft = .GUID_Herkunft
+                        ' Properties_Import_Naturgucker.OnlyArten = .OnlyArten
+                        ' Properties_Import_Naturgucker.OnlyProtectedArten = .OnlyProtectedArten
+                        ' Properties_Import_Naturgucker.OnlyWithCoords = .OnlyWithCoords
+                        ' Properties_Import_Naturgucker.OnlyUserData = .OnlyEigeneDaten
 
-                        ' OverwriteData follows the dialog's ChangedBeobachtungen flag, as in the
-                        ' Artenfinder, Werbeo, InSax and Ornitho cases.
-                        OverwriteData = .ChangedBeobachtungen
+                        ' ' OverwriteData follows the dialog's ChangedBeobachtungen flag, as in the
+                        ' ' Artenfinder, Werbeo, InSax and Ornitho cases.
+                        ' OverwriteData = .ChangedBeobachtungen
 
-                        Return True
+                        ' Return True
 
-                    Else
-                        Application.BusyEnd("Import")
-                        Return False
+                    ' Else
+                        ' Application.BusyEnd("Import")
+                        ' Return False
 
-                    End If
+                    ' End If
 
-                End With
+                ' End With
 
             Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.REST_Artenfinder
 
@@ -566,45 +567,45 @@ Partial Public Class clsImport
 
                 End With
 
-            Case BaseClasses.clsEnums.eImportTypes.REST_Ornitho, BaseClasses.clsEnums.eImportTypes.XML_Ornitho
+            ' set aside: Assistents.DevEx.frmAssiImportOrnitho, Properties_Import_Ornitho not in the build: Case BaseClasses.clsEnums.eImportTypes.REST_Ornitho, BaseClasses.clsEnums.eImportTypes.XML_Ornitho
 
-                Dim ass As New Assistents.DevEx.frmAssiImportOrnitho(Application)
+                ' Dim ass As New Assistents.DevEx.frmAssiImportOrnitho(Application)
 
-                ' Modus must be set before ShowDialog so the dialog opens in event or server mode.
-                Select Case Type
-                    Case BaseClasses.clsEnums.eImportTypes.XML_Ornitho
-                        ass.Modus = BaseClasses.clsEnums.eImport_Ornitho_Modus.XMLDatei
-                    Case BaseClasses.clsEnums.eImportTypes.REST_Ornitho
-                        ass.Modus = BaseClasses.clsEnums.eImport_Ornitho_Modus.Webservice
-                End Select
+                ' ' Modus must be set before ShowDialog so the dialog opens in event or server mode.
+                ' Select Case Type
+                    ' Case BaseClasses.clsEnums.eImportTypes.XML_Ornitho
+                        ' ass.Modus = BaseClasses.clsEnums.eImport_Ornitho_Modus.XMLDatei
+                    ' Case BaseClasses.clsEnums.eImportTypes.REST_Ornitho
+                        ' ass.Modus = BaseClasses.clsEnums.eImport_Ornitho_Modus.Webservice
+                ' End Select
 
 
-                With ass
-                    If .ShowDialog(Application.System.MainWindow) = DialogResult.OK Then
+                ' With ass
+                    ' If .ShowDialog(Application.System.MainWindow) = DialogResult.OK Then
 
-                        Properties_Import_Ornitho.Password = .Password
-                        Properties_Import_Ornitho.EMailAdresse = .EMailAdresse
-                        Properties_Import_Ornitho.EndDatum = .EndDatum
-                        Properties_Import_Ornitho.StartDatum = .StartDatum
-                        Properties_Import_Ornitho.GUID_Beobachter = .GUID_Beobachter
-                        Properties_Import_Ornitho.BeobachterMapping = .BeobachterMapping
-                        Properties_Import_Ornitho.SplittDetails = .SplittDetails
-                        Properties_Import_Ornitho.ImportGemeindeZuOrtsbezeichnung = .ImportGemeindeZuOrtsbezeichnung
-                        Properties_Import_Ornitho.ImportKreisZuRegion = .ImportKreisZuRegion
+                        ' Properties_Import_Ornitho.Password = .Password
+                        ' Properties_Import_Ornitho.EMailAdresse = .EMailAdresse
+                        ' Properties_Import_Ornitho.EndDatum = .EndDatum
+                        ' Properties_Import_Ornitho.StartDatum = .StartDatum
+                        ' Properties_Import_Ornitho.GUID_Beobachter = .GUID_Beobachter
+                        ' Properties_Import_Ornitho.BeobachterMapping = .BeobachterMapping
+                        ' Properties_Import_Ornitho.SplittDetails = .SplittDetails
+                        ' Properties_Import_Ornitho.ImportGemeindeZuOrtsbezeichnung = .ImportGemeindeZuOrtsbezeichnung
+                        ' Properties_Import_Ornitho.ImportKreisZuRegion = .ImportKreisZuRegion
 
-                        FileName = .FileName
+                        ' FileName = .FileName
 
-                        OverwriteData = .ChangedBeobachtungen
+                        ' OverwriteData = .ChangedBeobachtungen
 
-                        Return True
+                        ' Return True
 
-                    Else
-                        Application.BusyEnd("Import")
-                        Return False
+                    ' Else
+                        ' Application.BusyEnd("Import")
+                        ' Return False
 
-                    End If
+                    ' End If
 
-                End With
+                ' End With
 
             ' set aside: eImportTypes declares no such member: Case BaseClasses.clsEnums.eImportTypes.Files_MBCPL
 

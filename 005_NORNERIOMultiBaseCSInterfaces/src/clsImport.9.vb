@@ -19,32 +19,32 @@ Partial Public Class clsImport
     ' SteineXHaltungBoehnSMP imports get no data maintenance at all. This check runs before the
     ' second Select, so none of its branches is reached for that type.
     Select Case Type
-      Case clsEnums.eImportTypes.SteineXHaltungBoehnSMP
-        ' keine Datenpflege
-        Exit Sub
+      ' set aside: eImportTypes declares no member SteineXHaltungBoehnSMP (type of another product): Case clsEnums.eImportTypes.SteineXHaltungBoehnSMP
+        ' ' keine Datenpflege
+        ' Exit Sub
     End Select
 
     Select Case Type
-      Case clsEnums.eImportTypes.RohreReparaturYESAPro
-        ' ClearWorkItems and IsDoAllWorkItems = False restrict the run to explicitly enabled
-        ' items. No item is enabled here; DoWorkAfterReferenzUpdate runs instead of DoWork.
-        With New clsDataMaintenance(Application)
-          .ClearWorkItems()
-          .IsDoAllWorkItems = False
-          .IsShowProgress = ShowProgress
-          .IsShowResult = False
-          .DoWorkAfterReferenzUpdate()
-        End With
+      ' set aside: eImportTypes declares no member RohreReparaturYESAPro (type of another product): Case clsEnums.eImportTypes.RohreReparaturYESAPro
+        ' ' ClearWorkItems and IsDoAllWorkItems = False restrict the run to explicitly enabled
+        ' ' items. No item is enabled here; DoWorkAfterReferenzUpdate runs instead of DoWork.
+        ' With New clsDataMaintenance(Application)
+          ' .ClearWorkItems()
+          ' .IsDoAllWorkItems = False
+          ' .IsShowProgress = ShowProgress
+          ' .IsShowResult = False
+          ' .DoWorkAfterReferenzUpdate()
+        ' End With
 
-      Case clsEnums.eImportTypes.RohrReparaturSIA
-        With New clsDataMaintenance(Application)
-          .ClearWorkItems()
-          .IsDoAllWorkItems = False
-          .IsShowProgress = ShowProgress
-          .IsShowResult = False
-          .SetWorkItemEnabled(clsDataMaintenance.eWorkItems.DoPflegeAufmassdaten, True)
-          .DoWork()
-        End With
+      ' set aside: eImportTypes declares no member RohrReparaturSIA (type of another product): Case clsEnums.eImportTypes.RohrReparaturSIA
+        ' With New clsDataMaintenance(Application)
+          ' .ClearWorkItems()
+          ' .IsDoAllWorkItems = False
+          ' .IsShowProgress = ShowProgress
+          ' .IsShowResult = False
+          ' .SetWorkItemEnabled(clsDataMaintenance.eWorkItems.DoPflegeAufmassdaten, True)
+          ' .DoWork()
+        ' End With
 
       Case Else
         ' 5.3.4 #3307
@@ -54,7 +54,7 @@ Partial Public Class clsImport
           .IsDoAllWorkItems = False
           .IsShowProgress = ShowProgress
           .IsShowResult = False
-          .SetWorkItemEnabled(clsDataMaintenance.eWorkItems.DoPflegeReferenzen, True)
+          .SetWorkItemEnabled(clsDataMaintenance.eWorkItems.AfterImportDataBase, True)
           .DoWork()
         End With
 
@@ -68,9 +68,9 @@ Partial Public Class clsImport
   ''' <remarks></remarks>
   Public Sub ShowImportErrorsForm()
 
-    With New frmShowLogs()
+    With New Standard.Components.Forms.DevEx.frmShowLogs()
       .AppTitle = Application.Version.AppTitle
-      .LogType = frmShowLogs.eLogType.Errors
+      .LogType = Standard.Components.Forms.DevEx.frmShowLogs.eLogType.Import_Errors
       .LogItems = ImportErrors
       .FileName = FileName
       .IsShowGrid2Farbig = Application.Optionen.AppSettings.IsShowGrid2Farbig
@@ -90,9 +90,9 @@ Partial Public Class clsImport
   ''' <remarks></remarks>
   Public Function ShowImportStatForm() As Boolean
 
-    With New frmShowLogs()
+    With New Standard.Components.Forms.DevEx.frmShowLogs()
       .AppTitle = Application.Version.AppTitle
-      .LogType = frmShowLogs.eLogType.ImportStat
+      .LogType = Standard.Components.Forms.DevEx.frmShowLogs.eLogType.Import_Logs
       .DatasetLogs = ImportStat_Dataset
       .DatasetDetails = ImportStatDetails_Dataset
       .DatasetChangedItems = ImportStatChangedItems_Dataset

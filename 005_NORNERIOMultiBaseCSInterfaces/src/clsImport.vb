@@ -36,16 +36,16 @@ Partial Public Class clsImport
     ''' WithEvents lets other parts of this partial class handle each importer's events with Handles
     ''' clauses. Each field stays Nothing until an importer is assigned.
     ''' </summary>
-    Private WithEvents _Import_Images As NORNERIO.MultiBaseCS.Tables.clsImport_Images
-    Private WithEvents _Import_FlorWin As NORNERIO.MultiBaseCS.Tables.clsImport_FlorWin
-    Private WithEvents _Import_MBFiles As NORNERIO.MultiBaseCS.Tables.clsImport_MBFiles
-    Private WithEvents _Import_Shape_Orte As NORNERIO.MultiBaseCS.Tables.clsImport_Shape_Orte
-    Private WithEvents _Import_FloraMV As NORNERIO.MultiBaseCS.Tables.clsImport_FloraMV
-    Private WithEvents _Import_FFH_Monitoring As NORNERIO.MultiBaseCS.Tables.clsImport_FFH_Monitoring
-    Private WithEvents _Import_FFH_Monitoring_MDB As NORNERIO.MultiBaseCS.Tables.clsImport_FFH_Monitoring_MDB
-    Private WithEvents _Import_Excel_Beobachtungen As NORNERIO.MultiBaseCS.Tables.clsImport_Excel_Beobachtungen
-    Private WithEvents _Import_Excel_Orte As NORNERIO.MultiBaseCS.Tables.clsImport_Excel_Orte
-    Private WithEvents _Import_Shape_Orte_Transponiert As NORNERIO.MultiBaseCS.Tables.clsImport_Shape_Orte_Transponiert
+    ' set aside: clsImport_Images not in the build: Private WithEvents _Import_Images As clsImport_Images
+    ' set aside: clsImport_FlorWin not in the build: Private WithEvents _Import_FlorWin As clsImport_FlorWin
+    ' set aside: clsImport_MBFiles not in the build: Private WithEvents _Import_MBFiles As clsImport_MBFiles
+    Private WithEvents _Import_Shape_Orte As clsImport_Shape_Orte
+    Private WithEvents _Import_FloraMV As clsImport_FloraMV
+    ' set aside: clsImport_FFH_Monitoring not in the build: Private WithEvents _Import_FFH_Monitoring As clsImport_FFH_Monitoring
+    ' set aside: clsImport_FFH_Monitoring_MDB not in the build: Private WithEvents _Import_FFH_Monitoring_MDB As clsImport_FFH_Monitoring_MDB
+    ' set aside: clsImport_Excel_Beobachtungen not in the build: Private WithEvents _Import_Excel_Beobachtungen As clsImport_Excel_Beobachtungen
+    Private WithEvents _Import_Excel_Orte As clsImport_Excel_Orte
+    Private WithEvents _Import_Shape_Orte_Transponiert As clsImport_Shape_Orte_Transponiert
 
     Public Event ShowWaitBar As ShowWaitBarEventHandler
     Public Event CloseWaitBar As CloseWaitBarEventHandler
@@ -97,7 +97,7 @@ Partial Public Class clsImport
 
     Public Property Properties_Import_InSax As New clsImport_REST_InSax_Properties
 
-    Public Property Properties_Import_Ornitho As New clsImport_REST_Ornitho_Properties
+    ' set aside: clsImport_REST_Ornitho_Properties not in the build (needs Assistents.frmAssiImportOrnitho): Public Property Properties_Import_Ornitho As New clsImport_REST_Ornitho_Properties
 
     Public Property Properties_Import_Insectis As New clsImport_Insectis_Properties
 

@@ -1558,7 +1558,7 @@ Public Class GMapMap
                 If oBuilder.ToString.Length > _App.Database.MaxQueryLength Or i = _Layer_GUID_Daten(Layer).Count - 1 Then
 
                     Beobachtungen.DatasetTyp = BaseClasses.clsBeobachtungen.eDatasetTyp.tblDatenWithJoins
-                    Beobachtungen.WhereClause = "GUID_Daten IN (" & oBuilder.ToString & ")"
+                    Beobachtungen.WhereClause = "tblDaten.GUID_Daten IN (" & oBuilder.ToString & ")"
                     oBuilder.Clear()
 
                     oDS = Beobachtungen.Dataset

@@ -226,7 +226,7 @@ Partial Public Class Gruppenbeobachtung
             If IsLocked Then
                 cmdLock.Visible = True
                 cmdLock.Checked = ButtonCheckState.Checked
-                If _App.UserRights.AllowLockItems And _App.User.HasRights(clsEnums.eUserRights.LockedItems, "", "", "") Then
+                If _App.UserRights.AllowLockItems And _App.User.HasRights(clsEnums.eUserRights.eEditLockStatus, "", "", "") Then
                     cmdLock.ToolTipTitle = "Änderungsschutz aktiv, hier klicken um den Änderungsschutz auszuschalten"
                 Else
                     cmdLock.ToolTipTitle = "Änderungsschutz aktiv"
@@ -235,7 +235,7 @@ Partial Public Class Gruppenbeobachtung
                 cmdLock.Checked = ButtonCheckState.Unchecked
                 ' An unlocked record shows the lock button only to users who are allowed to lock
                 ' items.
-                If _App.UserRights.AllowLockItems And _App.User.HasRights(clsEnums.eUserRights.LockedItems, "", "", "") Then
+                If _App.UserRights.AllowLockItems And _App.User.HasRights(clsEnums.eUserRights.eEditLockStatus, "", "", "") Then
                     cmdLock.ToolTipTitle = "Änderungsschutz nicht aktiv, hier klicken um den Änderungsschutz einzuschalten"
                     cmdLock.Visible = True
                 End If

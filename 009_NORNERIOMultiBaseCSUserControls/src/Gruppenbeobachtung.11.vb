@@ -74,12 +74,12 @@ Partial Public Class Gruppenbeobachtung
 			End If
 			' Only a numeric value is taken, so an empty or damaged entry leaves the current
 			' precision unchanged.
-			If Standard.BaseClasses.clsGlobalFunctions.IsNumber(Optionen.NewDataPreserveFields.Data(BaseClasses.clsNewDataPreserveFields.eDataField.Genauigkeitsstufe)) Then _
-				_BeobachtungGroupBasis.ID_GenauigkeitDatum = Optionen.NewDataPreserveFields.Data(BaseClasses.clsNewDataPreserveFields.eDataField.Genauigkeitsstufe)
+			If Standard.BaseClasses.clsGlobalFunctions.IsNumber(Optionen.NewDataPreserveFields.Data(BaseClasses.clsNewDataPreserveFields.eDataField.ID_Genauigkeit_Datum)) Then _
+				_BeobachtungGroupBasis.ID_GenauigkeitDatum = Optionen.NewDataPreserveFields.Data(BaseClasses.clsNewDataPreserveFields.eDataField.ID_Genauigkeit_Datum)
 		End If
 
 
-		If Optionen.NewDataPreserveFields.IsPreserveBeobachter Then _BeobachtungGroupBasis.GUID_Beobachter = Optionen.NewDataPreserveFields.Data(BaseClasses.clsNewDataPreserveFields.eDataField.Beobachter)
+		If Optionen.NewDataPreserveFields.IsPreserveBeobachter Then _BeobachtungGroupBasis.GUID_Beobachter = Optionen.NewDataPreserveFields.Data(BaseClasses.clsNewDataPreserveFields.eDataField.GUID_Beobachter)
 
 		If Optionen.ViewControlSettingsGroup.IsWeitereBeobachter Then
 			If Optionen.NewDataPreserveFields.IsPreserveWeitereBeobachter Then _BeobachtungGroupBasis.Zusatz_WeitereBeobachter = Optionen.NewDataPreserveFields.Data(BaseClasses.clsNewDataPreserveFields.eDataField.WeitereBeobachter)
@@ -95,12 +95,12 @@ Partial Public Class Gruppenbeobachtung
 		IsWithData = Optionen.ViewControlSettingsGroup.IsHerkunft
 		If Optionen.RequiredFields.Herkunft Then IsWithData = True
 		If IsWithData Then
-			If Optionen.NewDataPreserveFields.IsPreserveHerkunft Then _BeobachtungGroupBasis.GUID_Herkunft = Optionen.NewDataPreserveFields.Data(BaseClasses.clsNewDataPreserveFields.eDataField.Herkunft)
+			If Optionen.NewDataPreserveFields.IsPreserveHerkunft Then _BeobachtungGroupBasis.GUID_Herkunft = Optionen.NewDataPreserveFields.Data(BaseClasses.clsNewDataPreserveFields.eDataField.GUID_Herkunft)
 		End If
 
 		If Optionen.NewDataPreserveFields.IsPreserveOrtsdaten Then
 			Dim GUID_Ort_preserve As String = Optionen.NewDataPreserveFields.Data(BaseClasses.clsNewDataPreserveFields.eDataField.GUID_Ort)
-			Dim IsJustErfasst As String = Optionen.NewDataPreserveFields.Data(BaseClasses.clsNewDataPreserveFields.eDataField.JustErfasst)
+			Dim IsJustErfasst As String = Optionen.NewDataPreserveFields.Data(BaseClasses.clsNewDataPreserveFields.eDataField.Flag_Basisort)
 
 			' CBool("") throws, so a missing flag is read as False.
 			If IsJustErfasst = "" Then IsJustErfasst = "0"
@@ -114,9 +114,9 @@ Partial Public Class Gruppenbeobachtung
 			' just entered. Otherwise they come from the linked place.
 			If Standard.Components.clsGlobalFunctions.GUID_Empty(GUID_Ort_preserve) OrElse CBool(IsJustErfasst) Then
 
-				Dim yWGS84 As String = Optionen.NewDataPreserveFields.Data(BaseClasses.clsNewDataPreserveFields.eDataField.Y)
-				Dim xWGS84 As String = Optionen.NewDataPreserveFields.Data(BaseClasses.clsNewDataPreserveFields.eDataField.X)
-				Dim ID_Toleranz As String = Optionen.NewDataPreserveFields.Data(BaseClasses.clsNewDataPreserveFields.eDataField.Toleranz)
+				Dim yWGS84 As String = Optionen.NewDataPreserveFields.Data(BaseClasses.clsNewDataPreserveFields.eDataField.yWGS84)
+				Dim xWGS84 As String = Optionen.NewDataPreserveFields.Data(BaseClasses.clsNewDataPreserveFields.eDataField.xWGS84)
+				Dim ID_Toleranz As String = Optionen.NewDataPreserveFields.Data(BaseClasses.clsNewDataPreserveFields.eDataField.ID_Toleranz)
 
 				If Standard.BaseClasses.clsGlobalFunctions.IsNumber(yWGS84) AndAlso Standard.BaseClasses.clsGlobalFunctions.IsNumber(xWGS84) Then
 					If Standard.BaseClasses.clsGlobalFunctions.IsNumber(ID_Toleranz) Then
@@ -383,22 +383,22 @@ Partial Public Class Gruppenbeobachtung
 		' back to the date field.
 		_NavigationInProgress = True
 		Select Case Direction
-			Case BaseClasses.clsEnums.eNavigation.eFilterFirst
+			Case BaseClasses.clsEnums.eNavigation.FirstItem
 				GUID_Group = Functions.GetGUID_Group_First(_App, IsExcludeAddIn)
-			Case BaseClasses.clsEnums.eNavigation.ePrevious
+			Case BaseClasses.clsEnums.eNavigation.PrevItem
 				' With no current group, previous and next both fall back to the first group.
 				If _BeobachtungGroupBasis Is Nothing Then
 					GUID_Group = Functions.GetGUID_Group_First(_App, IsExcludeAddIn)
 				Else
 					GUID_Group = Functions.GetGUID_Group_Prev(_App, _BeobachtungGroupBasis.GUID_Group, IsExcludeAddIn)
 				End If
-			Case BaseClasses.clsEnums.eNavigation.eNext
+			Case BaseClasses.clsEnums.eNavigation.NextItem
 				If _BeobachtungGroupBasis Is Nothing Then
 					GUID_Group = Functions.GetGUID_Group_First(_App, IsExcludeAddIn)
 				Else
 					GUID_Group = Functions.GetGUID_Group_Next(_App, _BeobachtungGroupBasis.GUID_Group, IsExcludeAddIn)
 				End If
-			Case BaseClasses.clsEnums.eNavigation.eFilterLast
+			Case BaseClasses.clsEnums.eNavigation.LastItem
 				GUID_Group = Functions.GetGUID_Group_Last(_App, IsExcludeAddIn)
 		End Select
 		_NavigationInProgress = False

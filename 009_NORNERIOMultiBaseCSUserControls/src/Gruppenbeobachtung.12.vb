@@ -219,7 +219,7 @@ Partial Public Class Gruppenbeobachtung
                 If .Store(True) = True Then
                     ' Region and source are handed to the shared combo datasets only after a
                     ' successful save.
-                    _App.NetObjects.ComboBoxDatasets.CheckReferenz(_BeobachtungGroupBasis.Region, clsComboBoxDatasets.eComboDatasetTyp.Regionen)
+                    _App.NetObjects.ComboBoxDatasets.CheckReferenz(_BeobachtungGroupBasis.Region, clsComboBoxDatasets.eComboDatasetTyp.Region)
                     _App.NetObjects.ComboBoxDatasets.CheckReferenz(_BeobachtungGroupBasis.Quelle, clsComboBoxDatasets.eComboDatasetTyp.Quelle)
                     ' A full reload replaces the fields from the stored object, while
                     ' RefreshEnabled only updates which controls are enabled.
@@ -410,35 +410,35 @@ Partial Public Class Gruppenbeobachtung
 
         If Not tmpMenu Is Nothing Then
 
-            tmpMenuItem = CType(tmpMenu.DropDownItems(cMenu_Allgemein_Fields_Datumsgenauigkeit.ToString), ToolStripMenuItem)
+            tmpMenuItem = CType(tmpMenu.DropDownItems(eMenuConstants.GruppenbeobachtungGenauigkeitDatum.ToString), ToolStripMenuItem)
             tmpMenuItem.Checked = Optionen.ViewControlSettingsGroup.IsDatumsgenauigkeit
 
-            tmpMenuItem = CType(tmpMenu.DropDownItems(cMenu_Allgemein_Fields_WeitereBeobachter.ToString), ToolStripMenuItem)
+            tmpMenuItem = CType(tmpMenu.DropDownItems(eMenuConstants.GruppenbeobachtungWeiterBeobachter.ToString), ToolStripMenuItem)
             tmpMenuItem.Checked = Optionen.ViewControlSettingsGroup.IsWeitereBeobachter
 
-            tmpMenuItem = CType(tmpMenu.DropDownItems(cMenu_Allgemein_Fields_Quelle.ToString), ToolStripMenuItem)
+            tmpMenuItem = CType(tmpMenu.DropDownItems(eMenuConstants.GruppenbeobachtungQuelle.ToString), ToolStripMenuItem)
             tmpMenuItem.Checked = Optionen.ViewControlSettingsGroup.IsQuelle
 
-            tmpMenuItem = CType(tmpMenu.DropDownItems(cMenu_Allgemein_Fields_Herkunft.ToString), ToolStripMenuItem)
+            tmpMenuItem = CType(tmpMenu.DropDownItems(eMenuConstants.GruppenbeobachtungHerkunft.ToString), ToolStripMenuItem)
             tmpMenuItem.Checked = Optionen.ViewControlSettingsGroup.IsHerkunft
 
-            tmpMenuItem = CType(tmpMenu.DropDownItems(cMenu_Allgemein_Fields_Herausgabe.ToString), ToolStripMenuItem)
+            tmpMenuItem = CType(tmpMenu.DropDownItems(eMenuConstants.GruppenbeobachtungHerausgabe.ToString), ToolStripMenuItem)
             tmpMenuItem.Checked = Optionen.ViewControlSettingsGroup.IsHerausgabe
 
-            tmpMenuItem = CType(tmpMenu.DropDownItems(cMenu_Allgemein_Fields_Verwendung.ToString), ToolStripMenuItem)
+            tmpMenuItem = CType(tmpMenu.DropDownItems(eMenuConstants.GruppenbeobachtungVerwendung.ToString), ToolStripMenuItem)
             tmpMenuItem.Checked = Optionen.ViewControlSettingsGroup.IsVerwendung
 
-            tmpMenuItem = CType(tmpMenu.DropDownItems(cMenu_Allgemein_Fields_FlagSyn.ToString), ToolStripMenuItem)
+            tmpMenuItem = CType(tmpMenu.DropDownItems(eMenuConstants.GruppenbeobachtungSynchronisation.ToString), ToolStripMenuItem)
             tmpMenuItem.Checked = Optionen.ViewControlSettingsGroup.IsFlagService
 
         End If
 
         ' Copy entries are shown only for app types ranked above OnlineServerLimited, which
         ' depends on the order of the eAppType values.
-        _ContextMenu_Allgemein.Items.Item(cMenu_Allgemein_Copy.ToString).Visible = _App.Version.AppType > clsAppVersion.eAppType.OnlineServerLimited
-        _ContextMenu_Allgemein.Items.Item(cMenu_Allgemein_CopySeperator.ToString).Visible = _App.Version.AppType > clsAppVersion.eAppType.OnlineServerLimited
+        _ContextMenu_Allgemein.Items.Item(cMenu_Allgemein_Copy.ToString).Visible = _App.Version.AppType > clsEnums.eAppType.Home
+        _ContextMenu_Allgemein.Items.Item(cMenu_Allgemein_CopySeperator.ToString).Visible = _App.Version.AppType > clsEnums.eAppType.Home
 
-        _ContextMenu_Allgemein.Items.Item(cMenu_Allgemein_Copy_Group.ToString).Enabled = _App.User.HasRights(eUserRights.CopyObject)
+        _ContextMenu_Allgemein.Items.Item(cMenu_Allgemein_Copy_Group.ToString).Enabled = _App.User.HasRights(eUserRights.eAddNew)
     End Sub
 
     Private Sub _ContextMenu_Ort_Opening(sender As Object, e As CancelEventArgs) Handles _ContextMenu_Ort.Opening
@@ -466,33 +466,33 @@ Partial Public Class Gruppenbeobachtung
         tmpMenu = CType(_ContextMenu_Ort.Items(cMenu_Ort_MapProperties.ToString), ToolStripMenuItem)
         If Not tmpMenu Is Nothing Then
             tmpMenuItem = CType(tmpMenu.DropDownItems(cMenu_Ort_Map_Dateibasiert.ToString), ToolStripMenuItem)
-            tmpMenuItem.Checked = CBool(IIf(Optionen.LocalizationSettings.MapType = clsEnums.eMapTypes.ESRI_Dateibasiert, True, False))
+            tmpMenuItem.Checked = CBool(IIf(Optionen.LocalizationSettings.MapType = clsEnums.eMapTypes.Images, True, False))
             ' The file-based map type is hidden for app types up to OnlineServerLimited, although
             ' its check mark is still set.
-            tmpMenuItem.Visible = _App.Version.AppType > clsAppVersion.eAppType.OnlineServerLimited
+            tmpMenuItem.Visible = _App.Version.AppType > clsEnums.eAppType.Home
             tmpMenuItem = CType(tmpMenu.DropDownItems(cMenu_Ort_Map_WebTileServer.ToString), ToolStripMenuItem)
             tmpMenuItem.Checked = CBool(IIf(Optionen.LocalizationSettings.MapType = clsEnums.eMapTypes.WebTileserver, True, False))
             tmpMenuItem = CType(tmpMenu.DropDownItems(cMenu_Ort_Map_WMS.ToString), ToolStripMenuItem)
-            tmpMenuItem.Checked = CBool(IIf(Optionen.LocalizationSettings.MapType = clsEnums.eMapTypes.WMS_Server, True, False))
+            tmpMenuItem.Checked = CBool(IIf(Optionen.LocalizationSettings.MapType = clsEnums.eMapTypes.WMS, True, False))
         End If
 
         tmpMenu = CType(_ContextMenu_Ort.Items(cMenu_Ort_Fields.ToString), ToolStripMenuItem)
 
         If Not tmpMenu Is Nothing Then
 
-            tmpMenuItem = CType(tmpMenu.DropDownItems(cMenu_Ort_Fields_Biotop.ToString), ToolStripMenuItem)
+            tmpMenuItem = CType(tmpMenu.DropDownItems(eMenuConstants.TableOrtBiotop.ToString), ToolStripMenuItem)
             tmpMenuItem.Checked = Optionen.ViewControlSettingsGroup.IsBiotop
 
-            tmpMenuItem = CType(tmpMenu.DropDownItems(cMenu_Ort_Fields_Hoehe.ToString), ToolStripMenuItem)
+            tmpMenuItem = CType(tmpMenu.DropDownItems(eMenuConstants.TableOrtHoehe.ToString), ToolStripMenuItem)
             tmpMenuItem.Checked = Optionen.ViewControlSettingsGroup.IsHoehe
 
-            tmpMenuItem = CType(tmpMenu.DropDownItems(cMenu_Ort_Fields_Region.ToString), ToolStripMenuItem)
+            tmpMenuItem = CType(tmpMenu.DropDownItems(eMenuConstants.TableOrtRegion.ToString), ToolStripMenuItem)
             tmpMenuItem.Checked = Optionen.ViewControlSettingsGroup.IsRegion
 
-            tmpMenuItem = CType(tmpMenu.DropDownItems(cMenu_Ort_Fields_FeatureInfo.ToString), ToolStripMenuItem)
+            tmpMenuItem = CType(tmpMenu.DropDownItems(eMenuConstants.TableOrtShape.ToString), ToolStripMenuItem)
             tmpMenuItem.Checked = Optionen.ViewControlSettingsGroup.IsShapeInformationen
 
-            tmpMenuItem = CType(tmpMenu.DropDownItems(cMenu_Ort_Fields_Synonyme.ToString), ToolStripMenuItem)
+            tmpMenuItem = CType(tmpMenu.DropDownItems(eMenuConstants.TableOrtSynonyme.ToString), ToolStripMenuItem)
             tmpMenuItem.Checked = Optionen.ViewControlSettingsGroup.IsSynonymeNummer
 
         End If
@@ -533,7 +533,7 @@ Partial Public Class Gruppenbeobachtung
 
         ' Normalizes valid input, for example m=3, j=1998 gives "3/1998" and m=0 gives "1998".
         ' Text that cannot be parsed is left unchanged.
-        If GetMonatJahrFromText(t, m, j) Then
+        If BaseClasses.clsGlobalFunctions.GetMonatJahrFromText(t, m, j) Then
             If m > 0 Then
                 txtMonat.Value = CStr(m) & "/" & CStr(j)
             Else

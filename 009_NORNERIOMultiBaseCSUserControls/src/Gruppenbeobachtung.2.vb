@@ -29,11 +29,11 @@ Partial Public Class Gruppenbeobachtung
       ' The form is created and registered only when the registry has none yet. The local field
       ' caches whatever the registry returns.
       If _frmSearchOrte Is Nothing Then
-        If Not Application.Objects.Exists(clsApplication_Objects.eObjects.SearchOrte) Then
+        If Not Application.Objects.Exists(clsApplication_Objects.eObjects.SearchOrt) Then
           Dim frm As frmSearchOrte = New frmSearchOrte(Application, "", "")
-          Application.Objects.AddObject(clsApplication_Objects.eObjects.SearchOrte, frm)
+          Application.Objects.AddObject(clsApplication_Objects.eObjects.SearchOrt, frm)
         End If
-        _frmSearchOrte = Application.Objects.GetObject(clsApplication_Objects.eObjects.SearchOrte)
+        _frmSearchOrte = Application.Objects.GetObject(clsApplication_Objects.eObjects.SearchOrt)
       End If
       With _frmSearchOrte
         .Include_Gliederung = False

@@ -31,11 +31,11 @@ Partial Public Class Gruppenbeobachtung
       ' Herkunft.
       If Group_IsNew Then
         ' Neu
-        Return _App.User.HasRights(clsEnums.eUserRights.Add, "", tmp, "")
+        Return _App.User.HasRights(clsEnums.eUserRights.eAddNew, "", tmp, "")
       Else
         If IsWriteProtected Then Return False
         If IsLocked Then Return False
-        Return _App.User.HasRights(clsEnums.eUserRights.Edit, _BeobachtungGroupBasis.GUID_User, tmp, _BeobachtungGroupBasis.GUID_Herkunft)
+        Return _App.User.HasRights(clsEnums.eUserRights.eEdit, _BeobachtungGroupBasis.GUID_User, tmp, _BeobachtungGroupBasis.GUID_Herkunft)
       End If
     End Get
   End Property
@@ -116,7 +116,7 @@ Partial Public Class Gruppenbeobachtung
 
       If BaseClasses.clsGlobalFunctions.GUID_Equal(tmp.ToString, GUID_Daten) Then
         tmpRecord.SetSelected(True)
-        tmpRecord.SetCurrent(True)
+        tmpRecord.SetCurrent()
         blnFound = True
       Else
         tmpRecord.SetSelected(False)
@@ -128,7 +128,7 @@ Partial Public Class Gruppenbeobachtung
       ' Records.Item(0) from being read on an empty list.
       tmpRecord = GridGroupingControl.Table.Records.Item(0)
       tmpRecord.SetSelected(True)
-      tmpRecord.SetCurrent(True)
+      tmpRecord.SetCurrent()
     End If
 
     GridGroupingControl.EndUpdate(True)

@@ -41,51 +41,51 @@ Partial Public Class Gruppenbeobachtung
         ' DoEvents processes pending window messages first, so the context menu closes and the
         ' control repaints before a slow action runs. Other queued events can also run here,
         ' before the Select Case.
-        Application.DoEvents()
+        System.Windows.Forms.Application.DoEvents()
 
         ' Both sources reach this point as a numeric value or string and are converted to the
         ' enum. A number with no matching Case falls through and does nothing.
         Select Case CType(o, BaseClasses.clsEnums.eMenuConstants)
-            Case BaseClasses.clsEnums.eMenuConstants.ZeitAktuellerTag
+            Case eMenuConstants.ZeitAktuellerTag
                 If Not CanEditGroup Then Exit Sub
                 ' The date is written as dd.MM.yyyy. The month field gets the month without a
                 ' leading zero, a slash, then the four-digit year.
                 txtDatum.Value = Now.Date.ToString("dd.MM.yyyy")
                 txtMonat.Value = Now.Month & "/" & Now.Year
 
-            Case BaseClasses.clsEnums.eMenuConstants.ZeitKalender
+            Case eMenuConstants.ZeitKalender
                 ShowDatePicker()
-            Case BaseClasses.clsEnums.eMenuConstants.ZeitLöschen
+            Case eMenuConstants.ZeitLöschen
                 txtDatum.Value = ""
 
-            Case BaseClasses.clsEnums.eMenuConstants.CopyGUIDGroup
+            Case eMenuConstants.CopyGUIDGroup
                 ' The clipboard is cleared before the null check. With no group loaded, it ends up
                 ' empty rather than keeping an older value.
                 Clipboard.Clear()
                 If _BeobachtungGroupBasis IsNot Nothing Then Clipboard.SetText(_BeobachtungGroupBasis.GUID_Group)
 
-            Case BaseClasses.clsEnums.eMenuConstants.CopyGUIDBeobachter
+            Case eMenuConstants.CopyGUIDBeobachter
                 Clipboard.Clear()
                 If _BeobachtungGroupBasis IsNot Nothing Then Clipboard.SetText(_BeobachtungGroupBasis.GUID_Beobachter)
 
-            Case BaseClasses.clsEnums.eMenuConstants.CopyGUIDHerkunft
+            Case eMenuConstants.CopyGUIDHerkunft
                 Clipboard.Clear()
                 If _BeobachtungGroupBasis IsNot Nothing Then Clipboard.SetText(_BeobachtungGroupBasis.GUID_Herkunft)
 
-            Case BaseClasses.clsEnums.eMenuConstants.CopyGUIDOrt
+            Case eMenuConstants.CopyGUIDOrt
                 Clipboard.Clear()
                 If _BeobachtungGroupBasis Is Nothing Then Exit Sub
                 ' An empty place GUID is never copied, so this leaves the clipboard cleared.
                 If Not GUID_Empty(_BeobachtungGroupBasis.GUID_Ort) Then Clipboard.SetText(_BeobachtungGroupBasis.GUID_Ort)
 
-            Case BaseClasses.clsEnums.eMenuConstants.CopyIDToleranz
+            Case eMenuConstants.CopyIDToleranz
                 Clipboard.Clear()
                 If _BeobachtungGroupBasis IsNot Nothing Then Clipboard.SetText(_BeobachtungGroupBasis.ID_Toleranz)
 
-            Case BaseClasses.clsEnums.eMenuConstants.CopyGroup
+            Case eMenuConstants.CopyGroup
                 Group_Copy()
 
-            Case BaseClasses.clsEnums.eMenuConstants.ShowGroupInMap
+            Case eMenuConstants.ShowGroupInMap
 
                 If _BeobachtungGroupBasis Is Nothing Then Exit Sub
                 ' Without a linked place, the map receives an empty GUID and shows only the
@@ -96,30 +96,30 @@ Partial Public Class Gruppenbeobachtung
                     RaiseEvent ShowInMap(_Fundpunkt.X, _Fundpunkt.Y, "", CanEditOrtData And CanEditGroup)
                 End If
 
-            Case BaseClasses.clsEnums.eMenuConstants.ShowGoogleMaps
+            Case eMenuConstants.ShowGoogleMaps
                 ' This entry selects the WMS map type. The option is stored before MapTypeChanged
                 ' is raised, so it is already persisted when the handlers run.
                 Optionen.LocalizationSettings.MapType = clsEnums.eMapTypes.WMS
                 Optionen.Store()
                 RaiseEvent MapTypeChanged()
 
-            Case BaseClasses.clsEnums.eMenuConstants.ShowGoogleEarth
-                Optionen.LocalizationSettings.MapType = clsEnums.eMapTypes.GoogleEarth
+            Case eMenuConstants.ShowGoogleEarth
+                Optionen.LocalizationSettings.MapType = clsEnums.eMapTypes.Images
                 Optionen.Store()
                 RaiseEvent MapTypeChanged()
 
-            Case BaseClasses.clsEnums.eMenuConstants.ShowOSM
-                Optionen.LocalizationSettings.MapType = clsEnums.eMapTypes.OSM
+            Case eMenuConstants.ShowOSM
+                Optionen.LocalizationSettings.MapType = clsEnums.eMapTypes.WebTileServer
                 Optionen.Store()
                 RaiseEvent MapTypeChanged()
 
-            Case BaseClasses.clsEnums.eMenuConstants.ResetMapControl
+            Case eMenuConstants.ResetMapControl
                 RaiseEvent ResetMapControl()
 
-            Case BaseClasses.clsEnums.eMenuConstants.ChangeEPSG
+            Case eMenuConstants.ChangeEPSG
                 RaiseEvent DisplayEPSGChange()
 
-            Case BaseClasses.clsEnums.eMenuConstants.SaveOrtsTreffParams
+            Case eMenuConstants.SaveOrtsTreffParams
                 If Not CanEditGroup Then Exit Sub
                 ' A height or tolerance that is not numeric is sent as 0 instead of aborting the
                 ' save.
@@ -141,19 +141,19 @@ Partial Public Class Gruppenbeobachtung
                 Me.UseWaitCursor = False
                 Me.Cursor = Cursors.Default
 
-            Case BaseClasses.clsEnums.eMenuConstants.CalcHoehe
+            Case eMenuConstants.CalcHoehe
                 ' Height calculation, the grid assistant and coordinate codes all need both group
                 ' and place edit rights.
                 If Not CanEditGroup Or Not CanEditOrtData Then Exit Sub
                 CalcHoehe()
 
-            Case BaseClasses.clsEnums.eMenuConstants.DeleteOrtsData
+            Case eMenuConstants.DeleteOrtsData
                 If Not CanEditGroup Then Exit Sub
                 If GUID_Empty(GUID_Ort) Then Exit Sub
                 ' The place link is removed only after the user answers Yes. No is a no-op.
                 If MessageBox.Show("Möchten Sie die Ortszuordnung für diese Gruppe wirklich löschen?", _App.Version.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = System.Windows.Forms.DialogResult.Yes Then Me.Set_GUID_Ort("", False, False)
 
-            Case BaseClasses.clsEnums.eMenuConstants.ShowOrtsDaten
+            Case eMenuConstants.ShowOrtsDaten
                 If Not GUID_Empty(GUID_Ort) Then
                     Me.UseWaitCursor = True
                     Me.Cursor = Cursors.WaitCursor
@@ -161,45 +161,45 @@ Partial Public Class Gruppenbeobachtung
                     Me.UseWaitCursor = False
                     Me.Cursor = Cursors.Default
                 End If
-            Case BaseClasses.clsEnums.eMenuConstants.ShowRasterAssistent
+            Case eMenuConstants.ShowRasterAssistent
                 If Not CanEditGroup Or Not CanEditOrtData Then Exit Sub
                 ShowRasterAssistent()
 
-            Case BaseClasses.clsEnums.eMenuConstants.ShowCoordsCode
+            Case eMenuConstants.ShowCoordsCode
                 If Not CanEditGroup Or Not CanEditOrtData Then Exit Sub
                 Me.ShowCoordsCode()
 
-            Case BaseClasses.clsEnums.eMenuConstants.SearchOrt
+            Case eMenuConstants.SearchOrt
                 If Not CanEditGroup Then Exit Sub
                 SearchOrt()
 
-            Case BaseClasses.clsEnums.eMenuConstants.CreateBeobachterEvent
+            Case eMenuConstants.CreateBeobachterEvent
                 RaiseEvent CreateBeobachter()
-            Case BaseClasses.clsEnums.eMenuConstants.CreateHerkunft
+            Case eMenuConstants.CreateHerkunft
                 RaiseEvent CreateHerkunft()
 #Region "GridGroupingControl"
-            Case BaseClasses.clsEnums.eMenuConstants.ChangeFieldsLiteratur,
-                    BaseClasses.clsEnums.eMenuConstants.ChangeFieldsMethods,
-                    BaseClasses.clsEnums.eMenuConstants.ChangeFieldsNSG,
-                    BaseClasses.clsEnums.eMenuConstants.ChangeFieldsProjektBeobachtung,
-                    BaseClasses.clsEnums.eMenuConstants.ChangeFieldsProjektFlaeche,
-                    BaseClasses.clsEnums.eMenuConstants.ChangeFieldsProjektVerortung,
-                    BaseClasses.clsEnums.eMenuConstants.ChangeFieldsLinkedTable,
-                    BaseClasses.clsEnums.eMenuConstants.ChangeFieldsBeobachterTable,
-                    BaseClasses.clsEnums.eMenuConstants.ChangeFieldsBeobachtungTable,
-                    BaseClasses.clsEnums.eMenuConstants.ChangeFieldsArtTable,
-                    BaseClasses.clsEnums.eMenuConstants.ChangeFieldsZeitTable,
-                    BaseClasses.clsEnums.eMenuConstants.ChangeFieldsAnzahlTable
+            Case eMenuConstants.ChangeFieldsLiteratur,
+                    eMenuConstants.ChangeFieldsMethods,
+                    eMenuConstants.ChangeFieldsNSG,
+                    eMenuConstants.ChangeFieldsProjektBeobachtung,
+                    eMenuConstants.ChangeFieldsProjektFlaeche,
+                    eMenuConstants.ChangeFieldsProjektVerortung,
+                    eMenuConstants.ChangeFieldsLinkedTable,
+                    eMenuConstants.ChangeFieldsBeobachterTable,
+                    eMenuConstants.ChangeFieldsBeobachtungTable,
+                    eMenuConstants.ChangeFieldsArtTable,
+                    eMenuConstants.ChangeFieldsZeitTable,
+                    eMenuConstants.ChangeFieldsAnzahlTable
 
                 ' The clicked constant is passed on so ChangeFieldsVisible knows which field group
                 ' to toggle.
-                ChangeFieldsVisible(CType(o, BaseClasses.clsEnums.eMenuConstants))
+                ChangeFieldsVisible(CType(o, eMenuConstants))
 
-            Case BaseClasses.clsEnums.eMenuConstants.SelectColumns
+            Case eMenuConstants.SelectColumns
 
                 ShowColumnSelector()
 
-            Case BaseClasses.clsEnums.eMenuConstants.BeobkorrREmpfindungen
+            Case eMenuConstants.BeobkorrREmpfindungen
                 ' Needs at least one selected record and a GUID_Daten column. Each id goes through
                 ' FormatGUID_Std so the list holds one consistent GUID format.
                 If GridGroupingControl.Table.SelectedRecords.Count = 0 Then Exit Sub
@@ -210,7 +210,7 @@ Partial Public Class Gruppenbeobachtung
                 Next
                 SetKorrekturElemente(lElemente)
 
-            Case BaseClasses.clsEnums.eMenuConstants.LinkLiteraturPlural
+            Case eMenuConstants.LinkLiteraturPlural
                 If GridGroupingControl.Table.SelectedRecords.Count = 0 Then Exit Sub
                 If Not GridGroupingControl.TableDescriptor.Columns.Contains("GUID_Daten") Then Exit Sub
                 Dim lElemente As List(Of String) = New List(Of String)
@@ -219,7 +219,7 @@ Partial Public Class Gruppenbeobachtung
                 Next
                 AddLiteraturMapping(lElemente)
 
-            Case BaseClasses.clsEnums.eMenuConstants.LinkLiteraturBeobachtung
+            Case eMenuConstants.LinkLiteraturBeobachtung
                 If Not GridGroupingControl.TableDescriptor.Columns.Contains("GUID_Daten") Then Exit Sub
                 ' Literature linking for a single observation needs exactly one selected record.
                 ' It continues only if StoreBeforeEdit returns True.
@@ -227,7 +227,7 @@ Partial Public Class Gruppenbeobachtung
                 If Not StoreBeforeEdit() Then Exit Sub
                 RaiseEvent ShowLiteraturBeobachtung(GUID_Daten_Selected, CanEditGroup)
 
-            Case BaseClasses.clsEnums.eMenuConstants.LinkLiteraturArt
+            Case eMenuConstants.LinkLiteraturArt
                 If Not GridGroupingControl.TableDescriptor.Columns.Contains("ID_Art") Then Exit Sub
                 If GridGroupingControl.Table.SelectedRecords.Count <> 1 Then Exit Sub
                 If Not StoreBeforeEdit() Then Exit Sub
@@ -236,129 +236,129 @@ Partial Public Class Gruppenbeobachtung
                 RaiseEvent ShowLiteraturArt(CInt(GridGroupingControl.Table.SelectedRecords(0).Record.GetData.Item("ID_Art")))
             ' The first AddBeobachtung argument is the entry number 1 to 7. A second argument of 0
             ' means no template.
-            Case BaseClasses.clsEnums.eMenuConstants.AddBeobachtung_1
+            Case eMenuConstants.AddBeobachtung_1
                 If Not CanEditGroup Then Exit Sub
                 ' Adding needs both group edit rights and the user's Write_Data right. Without
                 ' either, the click does nothing and shows no message.
-                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.Write_Data, "", "", "") Then
+                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.eAddNew, "", "", "") Then
                     RaiseEvent AddBeobachtung(1, 0)
                 End If
-            Case BaseClasses.clsEnums.eMenuConstants.AddBeobachtung_2
+            Case eMenuConstants.AddBeobachtung_2
                 If Not CanEditGroup Then Exit Sub
-                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.Write_Data, "", "", "") Then
+                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.eAddNew, "", "", "") Then
                     RaiseEvent AddBeobachtung(2, 0)
                 End If
-            Case BaseClasses.clsEnums.eMenuConstants.AddBeobachtung_3
+            Case eMenuConstants.AddBeobachtung_3
                 If Not CanEditGroup Then Exit Sub
-                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.Write_Data, "", "", "") Then
+                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.eAddNew, "", "", "") Then
                     RaiseEvent AddBeobachtung(3, 0)
                 End If
-            Case BaseClasses.clsEnums.eMenuConstants.AddBeobachtung_4
+            Case eMenuConstants.AddBeobachtung_4
                 If Not CanEditGroup Then Exit Sub
-                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.Write_Data, "", "", "") Then
+                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.eAddNew, "", "", "") Then
                     RaiseEvent AddBeobachtung(4, 0)
                 End If
-            Case BaseClasses.clsEnums.eMenuConstants.AddBeobachtung_5
+            Case eMenuConstants.AddBeobachtung_5
                 If Not CanEditGroup Then Exit Sub
-                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.Write_Data, "", "", "") Then
+                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.eAddNew, "", "", "") Then
                     RaiseEvent AddBeobachtung(5, 0)
                 End If
-            Case BaseClasses.clsEnums.eMenuConstants.AddBeobachtung_6
+            Case eMenuConstants.AddBeobachtung_6
                 If Not CanEditGroup Then Exit Sub
-                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.Write_Data, "", "", "") Then
+                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.eAddNew, "", "", "") Then
                     RaiseEvent AddBeobachtung(6, 0)
                 End If
-            Case BaseClasses.clsEnums.eMenuConstants.AddBeobachtung_7
+            Case eMenuConstants.AddBeobachtung_7
                 If Not CanEditGroup Then Exit Sub
-                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.Write_Data, "", "", "") Then
+                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.eAddNew, "", "", "") Then
                     RaiseEvent AddBeobachtung(7, 0)
                 End If
             ' These entries pass the matching VorlageFund constant as the template together with
             ' the same entry number.
-            Case BaseClasses.clsEnums.eMenuConstants.AddFund_1
+            Case eMenuConstants.AddFund_1
                 If Not CanEditGroup Then Exit Sub
-                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.Write_Data, "", "", "") Then
-                    RaiseEvent AddBeobachtung(1, BaseClasses.clsEnums.eMenuConstants.VorlageFund_1)
+                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.eAddNew, "", "", "") Then
+                    RaiseEvent AddBeobachtung(1, eMenuConstants.VorlageFund_1)
                 End If
-            Case BaseClasses.clsEnums.eMenuConstants.AddFund_2
+            Case eMenuConstants.AddFund_2
                 If Not CanEditGroup Then Exit Sub
-                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.Write_Data, "", "", "") Then
-                    RaiseEvent AddBeobachtung(2, BaseClasses.clsEnums.eMenuConstants.VorlageFund_2)
+                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.eAddNew, "", "", "") Then
+                    RaiseEvent AddBeobachtung(2, eMenuConstants.VorlageFund_2)
                 End If
-            Case BaseClasses.clsEnums.eMenuConstants.AddFund_3
+            Case eMenuConstants.AddFund_3
                 If Not CanEditGroup Then Exit Sub
-                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.Write_Data, "", "", "") Then
-                    RaiseEvent AddBeobachtung(3, BaseClasses.clsEnums.eMenuConstants.VorlageFund_3)
+                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.eAddNew, "", "", "") Then
+                    RaiseEvent AddBeobachtung(3, eMenuConstants.VorlageFund_3)
                 End If
-            Case BaseClasses.clsEnums.eMenuConstants.AddFund_4
+            Case eMenuConstants.AddFund_4
                 If Not CanEditGroup Then Exit Sub
-                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.Write_Data, "", "", "") Then
-                    RaiseEvent AddBeobachtung(4, BaseClasses.clsEnums.eMenuConstants.VorlageFund_4)
+                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.eAddNew, "", "", "") Then
+                    RaiseEvent AddBeobachtung(4, eMenuConstants.VorlageFund_4)
                 End If
-            Case BaseClasses.clsEnums.eMenuConstants.AddFund_5
+            Case eMenuConstants.AddFund_5
                 If Not CanEditGroup Then Exit Sub
-                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.Write_Data, "", "", "") Then
-                    RaiseEvent AddBeobachtung(5, BaseClasses.clsEnums.eMenuConstants.VorlageFund_5)
+                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.eAddNew, "", "", "") Then
+                    RaiseEvent AddBeobachtung(5, eMenuConstants.VorlageFund_5)
                 End If
-            Case BaseClasses.clsEnums.eMenuConstants.AddFund_6
+            Case eMenuConstants.AddFund_6
                 If Not CanEditGroup Then Exit Sub
-                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.Write_Data, "", "", "") Then
-                    RaiseEvent AddBeobachtung(6, BaseClasses.clsEnums.eMenuConstants.VorlageFund_6)
+                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.eAddNew, "", "", "") Then
+                    RaiseEvent AddBeobachtung(6, eMenuConstants.VorlageFund_6)
                 End If
-            Case BaseClasses.clsEnums.eMenuConstants.AddFund_7
+            Case eMenuConstants.AddFund_7
                 If Not CanEditGroup Then Exit Sub
-                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.Write_Data, "", "", "") Then
-                    RaiseEvent AddBeobachtung(7, BaseClasses.clsEnums.eMenuConstants.VorlageFund_7)
+                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.eAddNew, "", "", "") Then
+                    RaiseEvent AddBeobachtung(7, eMenuConstants.VorlageFund_7)
                 End If
             ' These entries pass the matching VorlageGroupObs constant as the template.
-            Case BaseClasses.clsEnums.eMenuConstants.AddGroupObs_1
+            Case eMenuConstants.AddGroupObs_1
                 If Not CanEditGroup Then Exit Sub
-                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.Write_Data, "", "", "") Then
-                    RaiseEvent AddBeobachtung(1, BaseClasses.clsEnums.eMenuConstants.VorlageGroupObs_1)
+                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.eAddNew, "", "", "") Then
+                    RaiseEvent AddBeobachtung(1, eMenuConstants.VorlageGroupObs_1)
                 End If
-            Case BaseClasses.clsEnums.eMenuConstants.AddGroupObs_2
+            Case eMenuConstants.AddGroupObs_2
                 If Not CanEditGroup Then Exit Sub
-                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.Write_Data, "", "", "") Then
-                    RaiseEvent AddBeobachtung(2, BaseClasses.clsEnums.eMenuConstants.VorlageGroupObs_2)
+                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.eAddNew, "", "", "") Then
+                    RaiseEvent AddBeobachtung(2, eMenuConstants.VorlageGroupObs_2)
                 End If
-            Case BaseClasses.clsEnums.eMenuConstants.AddGroupObs_3
+            Case eMenuConstants.AddGroupObs_3
                 If Not CanEditGroup Then Exit Sub
-                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.Write_Data, "", "", "") Then
-                    RaiseEvent AddBeobachtung(3, BaseClasses.clsEnums.eMenuConstants.VorlageGroupObs_3)
+                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.eAddNew, "", "", "") Then
+                    RaiseEvent AddBeobachtung(3, eMenuConstants.VorlageGroupObs_3)
                 End If
-            Case BaseClasses.clsEnums.eMenuConstants.AddGroupObs_4
+            Case eMenuConstants.AddGroupObs_4
                 If Not CanEditGroup Then Exit Sub
-                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.Write_Data, "", "", "") Then
-                    RaiseEvent AddBeobachtung(4, BaseClasses.clsEnums.eMenuConstants.VorlageGroupObs_4)
+                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.eAddNew, "", "", "") Then
+                    RaiseEvent AddBeobachtung(4, eMenuConstants.VorlageGroupObs_4)
                 End If
-            Case BaseClasses.clsEnums.eMenuConstants.AddGroupObs_5
+            Case eMenuConstants.AddGroupObs_5
                 If Not CanEditGroup Then Exit Sub
-                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.Write_Data, "", "", "") Then
-                    RaiseEvent AddBeobachtung(5, BaseClasses.clsEnums.eMenuConstants.VorlageGroupObs_5)
+                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.eAddNew, "", "", "") Then
+                    RaiseEvent AddBeobachtung(5, eMenuConstants.VorlageGroupObs_5)
                 End If
-            Case BaseClasses.clsEnums.eMenuConstants.AddGroupObs_6
+            Case eMenuConstants.AddGroupObs_6
                 If Not CanEditGroup Then Exit Sub
-                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.Write_Data, "", "", "") Then
-                    RaiseEvent AddBeobachtung(6, BaseClasses.clsEnums.eMenuConstants.VorlageGroupObs_6)
+                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.eAddNew, "", "", "") Then
+                    RaiseEvent AddBeobachtung(6, eMenuConstants.VorlageGroupObs_6)
                 End If
-            Case BaseClasses.clsEnums.eMenuConstants.AddGroupObs_7
+            Case eMenuConstants.AddGroupObs_7
                 If Not CanEditGroup Then Exit Sub
-                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.Write_Data, "", "", "") Then
-                    RaiseEvent AddBeobachtung(7, BaseClasses.clsEnums.eMenuConstants.VorlageGroupObs_7)
+                If _App.User.HasRights(BaseClasses.clsEnums.eUserRights.eAddNew, "", "", "") Then
+                    RaiseEvent AddBeobachtung(7, eMenuConstants.VorlageGroupObs_7)
                 End If
 
 
 #End Region
 
 #Region "GridBeobachtung"
-            Case BaseClasses.clsEnums.eMenuConstants.CopyValue
+            Case eMenuConstants.CopyValue
                 ' Copies the cell value the grid recorded when its context menu opened, not the
                 ' current selection.
                 Clipboard.SetText(GridGroupingControl.LastContextMenuValue)
 
-            Case BaseClasses.clsEnums.eMenuConstants.DeleteBeobachtung
+            Case eMenuConstants.DeleteBeobachtung
                 DeleteSelectedBeobachtungen()
-            Case BaseClasses.clsEnums.eMenuConstants.EditDatensatz
+            Case eMenuConstants.EditDatensatz
                 ' Editing one record needs exactly one selected record and a successful
                 ' StoreBeforeEdit. The edit event gets CanEditGroup so the editor can follow the
                 ' group's edit state.
@@ -366,7 +366,7 @@ Partial Public Class Gruppenbeobachtung
                 If Not StoreBeforeEdit() Then Exit Sub
                 RaiseEvent EditBeobachtung(GUID_Daten_Selected, CanEditGroup)
 
-            Case BaseClasses.clsEnums.eMenuConstants.EditItems
+            Case eMenuConstants.EditItems
                 If Not CanEditGroup Then Exit Sub
                 Dim lElemente As List(Of String) = New List(Of String)
                 If GridGroupingControl.Table.SelectedRecords.Count = 0 Then Exit Sub
@@ -380,7 +380,7 @@ Partial Public Class Gruppenbeobachtung
                 If lElemente.Count = 0 Then Exit Sub
                 RaiseEvent EditItems(lElemente)
 
-            Case BaseClasses.clsEnums.eMenuConstants.EditItemsMemo
+            Case eMenuConstants.EditItemsMemo
                 If Not CanEditGroup Then Exit Sub
                 Dim lElemente As List(Of String) = New List(Of String)
                 If GridGroupingControl.Table.SelectedRecords.Count = 0 Then Exit Sub
@@ -392,7 +392,7 @@ Partial Public Class Gruppenbeobachtung
                 If lElemente.Count = 0 Then Exit Sub
                 RaiseEvent EditItemsMemo(lElemente)
 
-            Case BaseClasses.clsEnums.eMenuConstants.ResolveFromGroup
+            Case eMenuConstants.ResolveFromGroup
                 If Not CanEditGroup Then Exit Sub
                 Dim lElemente As List(Of String) = New List(Of String)
                 If GridGroupingControl.Table.SelectedRecords.Count = 0 Then Exit Sub
@@ -404,7 +404,7 @@ Partial Public Class Gruppenbeobachtung
                 If lElemente.Count = 0 Then Exit Sub
                 ResolveFromGroup(lElemente)
 
-            Case BaseClasses.clsEnums.eMenuConstants.ShowDatensatz
+            Case eMenuConstants.ShowDatensatz
                 ' Needs exactly one selected record and is offered without a CanEditGroup check.
                 If GridGroupingControl.Table.SelectedRecords.Count <> 1 Then Exit Sub
                 RaiseEvent ShowDatensatz(GUID_Daten_Selected)
@@ -431,7 +431,7 @@ Partial Public Class Gruppenbeobachtung
                 If .ShowDialog = Windows.Forms.DialogResult.OK Then
                     ' An accepted result replaces the find point with tolerance STANDORT_BEV and
                     ' the value 5.
-                    Me.Set_Fundpunkt(.xWGS84, .yWGS84, BaseClasses.clsEnums.eToleranz.STANDORT_BEV, 5)
+                    Me.Set_Fundpunkt(.xWGS84, .yWGS84, BaseClasses.clsEnums.eToleranz.genau_bis_100_m, 5)
                 End If
 
             End With

@@ -34,19 +34,19 @@ Partial Public Class Gruppenbeobachtung
             ' TK25 depth from 1 to 5.
             Select Case CInt(txtToleranz.Value)
 
-                Case clsEnums.eToleranz.Streng, clsEnums.eToleranz.Exakt
+                Case clsEnums.eToleranz.ungenau, clsEnums.eToleranz.Raster_MTB
                     .Raster = ""
 
-                Case clsEnums.eToleranz.Etwas_unsicher, clsEnums.eToleranz.Leicht_unsicher
+                Case clsEnums.eToleranz.Raster_TK25_Quadrant_ungenau, clsEnums.eToleranz.Raster_Quadrant
                     .Raster = _Fundpunkt.TK25RasterValue(1)
 
-                Case clsEnums.eToleranz.Ziemlich_unsicher
+                Case clsEnums.eToleranz.Raster_4tel_Quadrant
                     .Raster = _Fundpunkt.TK25RasterValue(2)
 
-                Case clsEnums.eToleranz.ver_ach_unsicher
+                Case clsEnums.eToleranz.Raster_16tel_Quadrant
                     .Raster = _Fundpunkt.TK25RasterValue(3)
 
-                Case clsEnums.eToleranz.kein_naheres_Raster
+                Case clsEnums.eToleranz.genau_500_bis_1000_m
                     .Raster = _Fundpunkt.TK25RasterValue(4)
 
                 Case Else
@@ -78,19 +78,19 @@ Partial Public Class Gruppenbeobachtung
                         Select Case auswahl_raster
 
                             Case 0
-                                GLToleranz = clsEnums.eToleranz.Streng
+                                GLToleranz = clsEnums.eToleranz.unbekannt
                             Case 1
-                                GLToleranz = clsEnums.eToleranz.Etwas_unsicher
+                                GLToleranz = clsEnums.eToleranz.Raster_MTB
                             Case 2
-                                GLToleranz = clsEnums.eToleranz.Ziemlich_unsicher
+                                GLToleranz = clsEnums.eToleranz.Raster_Quadrant
                             Case 3
-                                GLToleranz = clsEnums.eToleranz.ver_ach_unsicher
+                                GLToleranz = clsEnums.eToleranz.Raster_4tel_Quadrant
                             Case 4
-                                GLToleranz = clsEnums.eToleranz.kein_naheres_Raster
+                                GLToleranz = clsEnums.eToleranz.Raster_16tel_Quadrant
                             Case 5
-                                GLToleranz = clsEnums.eToleranz.Faelschlich_bestimmt
+                                GLToleranz = clsEnums.eToleranz.genau_bis_100_m
                             Case Else
-                                GLToleranz = clsEnums.eToleranz.Ungenau
+                                GLToleranz = clsEnums.eToleranz.genau_bis_100_m
                         End Select
 
 
@@ -140,7 +140,7 @@ Partial Public Class Gruppenbeobachtung
 
         If _Beobachtungen Is Nothing Then
             _Beobachtungen = New clsBeobachtungen(_App)
-            _Beobachtungen.DatasetTyp = clsBeobachtungen.eDatasetTyp.GruppenbeobachtungAlle
+            _Beobachtungen.DatasetTyp = clsBeobachtungen.eDatasetTyp.tblDatenGruppenbeobachtung
         End If
 
         Dim SQLStdColNames As New StringBuilder
@@ -268,7 +268,7 @@ Partial Public Class Gruppenbeobachtung
 
                 ' A record the user may not delete is skipped without a message, so some
                 ' selected records can stay after a confirmed delete.
-                If Not .HasRights(clsEnums.eUserRights.Loeschrechte, Beobachtung.GUID_User, "", "") Then
+                If Not .HasRights(clsEnums.eUserRights.eDelete, Beobachtung.GUID_User, "", "") Then
                     Continue For
                 End If
 
@@ -533,7 +533,7 @@ Partial Public Class Gruppenbeobachtung
 
         If _Beobachtungen Is Nothing Then
             _Beobachtungen = New clsBeobachtungen(_App)
-            _Beobachtungen.DatasetTyp = clsBeobachtungen.eDatasetTyp.GruppenbeobachtungAlle
+            _Beobachtungen.DatasetTyp = clsBeobachtungen.eDatasetTyp.tblDatenGruppenbeobachtung
 
             ' Grid columns and captions are set only when the collection is first created, not
             ' on later refreshes.
@@ -622,7 +622,7 @@ Partial Public Class Gruppenbeobachtung
 
         End If
 
-        If Not _App.User.HasRights(clsEnums.eUserRights.Schreibrechte, "", ErrorMsg, "") Then
+        If Not _App.User.HasRights(clsEnums.eUserRights.eAddNew, "", ErrorMsg, "") Then
 
             MessageBox.Show(ErrorMsg, _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub

@@ -41,7 +41,7 @@ Partial Public Class Gruppenbeobachtung
                 sDefault.Clear()
                 sDefault.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Beobachter))
                 With txtBeobachter
-                    .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Combobox
+                    .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
                     ' ParentForm is Nothing while the panel is not hosted on a form, and OwnerForm
                     ' is then set to Nothing as well.
                     .OwnerForm = ParentForm
@@ -73,7 +73,7 @@ Partial Public Class Gruppenbeobachtung
             ' The filter stays empty unless a mode below sets it, so a new record in
             ' Herkunft_Nur_Liste mode, or a user with no origin items, gets the unfiltered list.
             Select Case _App.User.Herkunft_Mode
-                Case clsEnums.eModeHerkunft.Herkunft_Nur_Liste
+                Case clsEnums.eModeHerkunft.ExpandRights
                     ' The filter is applied only to a record that already exists and was last
                     ' saved by another user.
                     If Not GUID_Empty(BeobachtungGroupBasis.GUID_Daten) Then
@@ -81,7 +81,7 @@ Partial Public Class Gruppenbeobachtung
                             sWhere = _App.User.Herkunft_GUID_Herkunft_ComboxDataset_Filter
                         End If
                     End If
-                Case clsEnums.eModeHerkunft.Herkunft_Liste_Hinzufuegen
+                Case clsEnums.eModeHerkunft.ReduceRights
                     If _App.User.Herkunft_HasItems Then sWhere = _App.User.Herkunft_GUID_Herkunft_ComboxDataset_Filter
             End Select
 
@@ -104,11 +104,11 @@ Partial Public Class Gruppenbeobachtung
                 sDefault.Clear()
                 sDefault.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Herkunft))
                 With txtHerkunft
-                    .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Combobox
+                    .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
                     .OwnerForm = ParentForm
                     ' This is the only list that passes a where-clause (sWhere) to StdDataTable.
                     ' The other lists take the default arguments.
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Herkunft, True, _BeobachtungGroupBasis.ID_Kategorie, clsEnums.eAddInType.eKeinAddIn, sWhere), _App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Herkunft), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Herkunft), sDefault)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Herkunft, True, _BeobachtungGroupBasis.ID_Kategorie, clsEnums.eAddInType.Unbekannt, sWhere), _App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Herkunft), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Herkunft), sDefault)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
@@ -133,7 +133,7 @@ Partial Public Class Gruppenbeobachtung
                 sDefault.Clear()
                 sDefault.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitDatum))
                 With txtGenauigkeitDatum
-                    .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Combobox
+                    .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
                     .OwnerForm = ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitDatum, True, _BeobachtungGroupBasis.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitDatum), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitDatum), sDefault)
                     .IsShowAllIfOnlyOneLeft = True
@@ -155,7 +155,7 @@ Partial Public Class Gruppenbeobachtung
                 sDefault.Clear()
                 sDefault.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Quelle))
                 With txtQuelle
-                    .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Dataview
+                    .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
                     .OwnerForm = ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Quelle, True, _BeobachtungGroupBasis.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Quelle), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Quelle), sDefault)
                     .IsShowAllIfOnlyOneLeft = True
@@ -174,11 +174,11 @@ Partial Public Class Gruppenbeobachtung
         If Control Is txtSyncronisation Then
             If txtSyncronisation.DataTable Is Nothing Then
                 sDefault.Clear()
-                sDefault.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.eSyncronisation))
+                sDefault.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Synchronisation))
                 With txtSyncronisation
-                    .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Combobox
+                    .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.eSyncronisation, False, _BeobachtungGroupBasis.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.eSyncronisation), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.eSyncronisation), sDefault)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Synchronisation, False, _BeobachtungGroupBasis.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Synchronisation), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Synchronisation), sDefault)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
 
@@ -194,7 +194,7 @@ Partial Public Class Gruppenbeobachtung
                 sDefault.Clear()
                 sDefault.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Herausgabe))
                 With txtHerausgabe
-                    .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Combobox
+                    .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
                     .OwnerForm = ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Herausgabe, True, _BeobachtungGroupBasis.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Herausgabe), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Herausgabe), sDefault)
                     .IsShowAllIfOnlyOneLeft = True
@@ -213,7 +213,7 @@ Partial Public Class Gruppenbeobachtung
                 sDefault.Clear()
                 sDefault.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Verwendung))
                 With txtVerwendung
-                    .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Combobox
+                    .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
                     .OwnerForm = ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Verwendung, True, _BeobachtungGroupBasis.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Verwendung), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Verwendung), sDefault)
                     .IsShowAllIfOnlyOneLeft = True
@@ -233,7 +233,7 @@ Partial Public Class Gruppenbeobachtung
                 sDefault.Clear()
                 sDefault.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Toleranz))
                 With txtToleranz
-                    .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Combobox
+                    .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
                     .OwnerForm = ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Toleranz, True, _BeobachtungGroupBasis.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Toleranz), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Toleranz), sDefault)
                     .IsShowAllIfOnlyOneLeft = True
@@ -256,7 +256,7 @@ Partial Public Class Gruppenbeobachtung
                 sDefault.Clear()
                 sDefault.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Region))
                 With txtRegion
-                    .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Dataview
+                    .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
                     .OwnerForm = ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Region, True, _BeobachtungGroupBasis.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Region), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Region), sDefault)
                     .IsShowAllIfOnlyOneLeft = True
@@ -275,7 +275,7 @@ Partial Public Class Gruppenbeobachtung
                 sDefault.Clear()
                 sDefault.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Biotop))
                 With txtBiotop
-                    .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Combobox
+                    .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
                     .OwnerForm = ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Biotop, True, _BeobachtungGroupBasis.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Biotop), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Biotop), sDefault)
                     .IsShowAllIfOnlyOneLeft = True

@@ -30,7 +30,7 @@ Partial Public Class Gruppenbeobachtung
         ' The shared datasets are refreshed first, then the bound lists of these six boxes are
         ' cleared. The other combo boxes keep their lists.
         If ReloadCombos = True Then
-            _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.All)
+            _App.NetObjects.ComboBoxDatasets.Refresh()
             txtBeobachter.DataTable = Nothing
             txtQuelle.DataTable = Nothing
             txtHerkunft.DataTable = Nothing
@@ -164,11 +164,11 @@ Partial Public Class Gruppenbeobachtung
             ' The mode chosen in the dialog decides the result: Verknuepfen and Suchen call
             ' Set_GUID_Ort with different flags, and Data copies the values without a link.
             Select Case SearchOrte.Verknuepfungsmodus
-                Case clsEnums.eVerknuepfungsmodus.Verknuepfen
+                Case clsEnums.eVerknuepfungsmodus.Ortszuordnung
                     Set_GUID_Ort(SelectedOrtGUID, False, True)
-                Case clsEnums.eVerknuepfungsmodus.Suchen
+                Case clsEnums.eVerknuepfungsmodus.Basisort
                     Set_GUID_Ort(SelectedOrtGUID, True, True)
-                Case clsEnums.eVerknuepfungsmodus.Data
+                Case clsEnums.eVerknuepfungsmodus.NurWerte
                     Set_GUID_Ort_Data(SelectedOrtGUID)
             End Select
         End If
@@ -179,7 +179,7 @@ Partial Public Class Gruppenbeobachtung
     End Sub
 
     Public Sub Set_Fundpunkt(xWGS84 As Double, yWGS84 As Double,
-                    Optional ByVal Toleranz As clsEnums.eToleranz = clsEnums.eToleranz.Fundort,
+                    Optional ByVal Toleranz As clsEnums.eToleranz = clsEnums.eToleranz.Genau,
                     Optional ByVal RasterLength As Integer = 5)
 
         Dim TK25RasterValue As Integer
@@ -194,13 +194,13 @@ Partial Public Class Gruppenbeobachtung
         ' An Unknown tolerance is resolved from the combo: a value of 0 becomes Fundort, and any
         ' other value is taken as the tolerance. txtToleranz.Value must be numeric here, because
         ' CDbl of non-numeric text throws.
-        If Toleranz = clsEnums.eToleranz.Unknown Then
+        If Toleranz = clsEnums.eToleranz.unbekannt Then
             If CDbl(txtToleranz.Value) = 0 Then
-                Toleranz = clsEnums.eToleranz.Fundort
+                Toleranz = clsEnums.eToleranz.Genau
             End If
         End If
 
-        If Toleranz = clsEnums.eToleranz.Unknown Then If CDbl(txtToleranz.Value) <> 0 Then Toleranz = CInt(txtToleranz.Value)
+        If Toleranz = clsEnums.eToleranz.unbekannt Then If CDbl(txtToleranz.Value) <> 0 Then Toleranz = CInt(txtToleranz.Value)
 
         If _Fundpunkt Is Nothing Then _Fundpunkt = New clsFundpunkt
         ' Coordinates are read back from the find point afterwards, so every later step uses the
@@ -339,11 +339,11 @@ Partial Public Class Gruppenbeobachtung
 
     Private Sub AddLiteraturMapping(GUIDs_Daten As List(Of String))
 
-        Dim frmSearch As NORNERIO.Standard.Components.Forms.frmListSearch
+        Dim frmSearch As NORNERIO.Standard.Components.Forms.DevEx.frmListSearch
         Dim SearchDS As DataSet
         Dim BeobachtungenEditDaten As clsBeobachtungenEdit
 
-        frmSearch = New NORNERIO.Standard.Components.Forms.frmListSearch("", "")
+        frmSearch = New NORNERIO.Standard.Components.Forms.DevEx.frmListSearch("", "")
         SearchDS = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, "SELECT GUID_Literatur AS GUID_Literatur, Titel AS Titel, " &
                                                                        "Untertitel AS Untertitel, Autor AS Autor, Jahr AS Jahr, Zeitschrift AS Zeitschrift, " &
                                                                        "Verlag AS Verlag, Schlagwort AS Schlagwort, Journal AS Journal, Vermerk AS Vermerk, " &
@@ -390,14 +390,14 @@ Partial Public Class Gruppenbeobachtung
 
         For Each Item As Object In frmSearch.SelectedValues
 
-            Dim Result As clsBeobachtungenEdit.eEditItemResults
+            Dim Result As Boolean
 
             ' Blank selections are skipped. Each reference is saved as its own Quellenangabe
             ' entry, with the GUID normalised, for all records in GUIDs_Daten.
             If Item.ToString.Trim = "" Then
                 Continue For
             Else
-                Result = BeobachtungenEditDaten.SaveData(clsEnums.eEditDataField.Quellenangabe, BaseClasses.clsGlobalFunctions.FormatGUID_Std(Item.ToString), clsBeobachtungenEdit.eSpecialFunctions.None, "", "")
+                Result = BeobachtungenEditDaten.SaveData(clsEnums.eEditDataField.Quelle, BaseClasses.clsGlobalFunctions.FormatGUID_Std(Item.ToString), clsBeobachtungenEdit.eSpecialFunctions.None, "", "")
             End If
 
         Next Item
@@ -406,11 +406,11 @@ Partial Public Class Gruppenbeobachtung
 
     Public Sub ReLoadCombos()
         _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Beobachter)
-        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.PunktgenauigkeitDatum_XMLAuswahlliste)
+        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitDatum)
         _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Herkunft)
-        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.BeobachtungVerwendung_XMLAuswahlliste)
-        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.BeobachtungHerausgabe_XMLAuswahlliste)
-        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.GruppeBeobachtungQuelle)
+        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Verwendung)
+        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Herausgabe)
+        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Quelle)
     End Sub
 
 #End Region ' Private methodes

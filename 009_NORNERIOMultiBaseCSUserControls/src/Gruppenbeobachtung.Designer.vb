@@ -846,7 +846,7 @@ Partial Class Gruppenbeobachtung
         Me.tlpOrt.SetColumnSpan(Me.txtBiotop, 3)
         Me.txtBiotop.DataFilter = ""
         Me.txtBiotop.DataTable = Nothing
-        Me.txtBiotop.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DualGrid
+        Me.txtBiotop.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtBiotop.DisplayMember = ""
         Me.txtBiotop.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtBiotop.ExcludeSearchColumns = CType(resources.GetObject("txtBiotop.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -894,7 +894,7 @@ Partial Class Gruppenbeobachtung
         Me.txtBiotop.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBiotop.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtBiotop.Ticks = CType(0, Long)
-        Me.txtBiotop.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.TextBoxButton
+        Me.txtBiotop.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtBiotop.Value = ""
         Me.txtBiotop.ValueMember = ""
         Me.txtBiotop.VisibleColumns = CType(resources.GetObject("txtBiotop.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -910,7 +910,7 @@ Partial Class Gruppenbeobachtung
         Me.tlpOrt.SetColumnSpan(Me.txtToleranz, 3)
         Me.txtToleranz.DataFilter = ""
         Me.txtToleranz.DataTable = Nothing
-        Me.txtToleranz.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DualGrid
+        Me.txtToleranz.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtToleranz.DisplayMember = ""
         Me.txtToleranz.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtToleranz.ExcludeSearchColumns = CType(resources.GetObject("txtToleranz.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -958,7 +958,7 @@ Partial Class Gruppenbeobachtung
         Me.txtToleranz.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtToleranz.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtToleranz.Ticks = CType(0, Long)
-        Me.txtToleranz.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.TextBoxButton
+        Me.txtToleranz.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtToleranz.Value = ""
         Me.txtToleranz.ValueMember = ""
         Me.txtToleranz.VisibleColumns = CType(resources.GetObject("txtToleranz.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1018,7 +1018,7 @@ Partial Class Gruppenbeobachtung
         Me.txtRegion.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtRegion.DataFilter = ""
         Me.txtRegion.DataTable = Nothing
-        Me.txtRegion.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DualGrid
+        Me.txtRegion.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtRegion.DisplayMember = ""
         Me.txtRegion.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtRegion.ExcludeSearchColumns = CType(resources.GetObject("txtRegion.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -1066,7 +1066,7 @@ Partial Class Gruppenbeobachtung
         Me.txtRegion.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtRegion.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtRegion.Ticks = CType(0, Long)
-        Me.txtRegion.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.TextBoxButton
+        Me.txtRegion.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtRegion.Value = ""
         Me.txtRegion.ValueMember = ""
         Me.txtRegion.VisibleColumns = CType(resources.GetObject("txtRegion.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1189,7 +1189,7 @@ Partial Class Gruppenbeobachtung
         Me.tlpAllgemein.SetColumnSpan(Me.txtGenauigkeitDatum, 3)
         Me.txtGenauigkeitDatum.DataFilter = ""
         Me.txtGenauigkeitDatum.DataTable = Nothing
-        Me.txtGenauigkeitDatum.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DualGrid
+        Me.txtGenauigkeitDatum.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtGenauigkeitDatum.DisplayMember = ""
         Me.txtGenauigkeitDatum.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtGenauigkeitDatum.ExcludeSearchColumns = CType(resources.GetObject("txtGenauigkeitDatum.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -1237,7 +1237,7 @@ Partial Class Gruppenbeobachtung
         Me.txtGenauigkeitDatum.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtGenauigkeitDatum.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtGenauigkeitDatum.Ticks = CType(0, Long)
-        Me.txtGenauigkeitDatum.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.TextBoxButton
+        Me.txtGenauigkeitDatum.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtGenauigkeitDatum.Value = ""
         Me.txtGenauigkeitDatum.ValueMember = ""
         Me.txtGenauigkeitDatum.VisibleColumns = CType(resources.GetObject("txtGenauigkeitDatum.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1261,7 +1261,7 @@ Partial Class Gruppenbeobachtung
         Me.txtSyncronisation.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtSyncronisation.DataFilter = ""
         Me.txtSyncronisation.DataTable = Nothing
-        Me.txtSyncronisation.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DualGrid
+        Me.txtSyncronisation.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtSyncronisation.DisplayMember = ""
         Me.txtSyncronisation.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtSyncronisation.ExcludeSearchColumns = CType(resources.GetObject("txtSyncronisation.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -1309,7 +1309,7 @@ Partial Class Gruppenbeobachtung
         Me.txtSyncronisation.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtSyncronisation.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtSyncronisation.Ticks = CType(0, Long)
-        Me.txtSyncronisation.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.TextBoxButton
+        Me.txtSyncronisation.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtSyncronisation.Value = ""
         Me.txtSyncronisation.ValueMember = ""
         Me.txtSyncronisation.VisibleColumns = CType(resources.GetObject("txtSyncronisation.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1324,7 +1324,7 @@ Partial Class Gruppenbeobachtung
         Me.txtVerwendung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtVerwendung.DataFilter = ""
         Me.txtVerwendung.DataTable = Nothing
-        Me.txtVerwendung.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DualGrid
+        Me.txtVerwendung.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtVerwendung.DisplayMember = ""
         Me.txtVerwendung.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtVerwendung.ExcludeSearchColumns = CType(resources.GetObject("txtVerwendung.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -1372,7 +1372,7 @@ Partial Class Gruppenbeobachtung
         Me.txtVerwendung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtVerwendung.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtVerwendung.Ticks = CType(0, Long)
-        Me.txtVerwendung.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.TextBoxButton
+        Me.txtVerwendung.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtVerwendung.Value = ""
         Me.txtVerwendung.ValueMember = ""
         Me.txtVerwendung.VisibleColumns = CType(resources.GetObject("txtVerwendung.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1405,7 +1405,7 @@ Partial Class Gruppenbeobachtung
         Me.txtHerausgabe.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtHerausgabe.DataFilter = ""
         Me.txtHerausgabe.DataTable = Nothing
-        Me.txtHerausgabe.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DualGrid
+        Me.txtHerausgabe.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtHerausgabe.DisplayMember = ""
         Me.txtHerausgabe.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtHerausgabe.ExcludeSearchColumns = CType(resources.GetObject("txtHerausgabe.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -1453,7 +1453,7 @@ Partial Class Gruppenbeobachtung
         Me.txtHerausgabe.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtHerausgabe.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtHerausgabe.Ticks = CType(0, Long)
-        Me.txtHerausgabe.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.TextBoxButton
+        Me.txtHerausgabe.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtHerausgabe.Value = ""
         Me.txtHerausgabe.ValueMember = ""
         Me.txtHerausgabe.VisibleColumns = CType(resources.GetObject("txtHerausgabe.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1646,7 +1646,7 @@ Partial Class Gruppenbeobachtung
         Me.txtHerkunft.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtHerkunft.DataFilter = ""
         Me.txtHerkunft.DataTable = Nothing
-        Me.txtHerkunft.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DualGrid
+        Me.txtHerkunft.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtHerkunft.DisplayMember = ""
         Me.txtHerkunft.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtHerkunft.ExcludeSearchColumns = CType(resources.GetObject("txtHerkunft.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -1694,7 +1694,7 @@ Partial Class Gruppenbeobachtung
         Me.txtHerkunft.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtHerkunft.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtHerkunft.Ticks = CType(0, Long)
-        Me.txtHerkunft.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.TextBoxButton
+        Me.txtHerkunft.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtHerkunft.Value = ""
         Me.txtHerkunft.ValueMember = ""
         Me.txtHerkunft.VisibleColumns = CType(resources.GetObject("txtHerkunft.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1710,7 +1710,7 @@ Partial Class Gruppenbeobachtung
         Me.tlpAllgemein.SetColumnSpan(Me.txtQuelle, 3)
         Me.txtQuelle.DataFilter = ""
         Me.txtQuelle.DataTable = Nothing
-        Me.txtQuelle.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DualGrid
+        Me.txtQuelle.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtQuelle.DisplayMember = ""
         Me.txtQuelle.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtQuelle.ExcludeSearchColumns = CType(resources.GetObject("txtQuelle.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -1758,7 +1758,7 @@ Partial Class Gruppenbeobachtung
         Me.txtQuelle.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtQuelle.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtQuelle.Ticks = CType(0, Long)
-        Me.txtQuelle.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.TextBoxButton
+        Me.txtQuelle.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtQuelle.Value = ""
         Me.txtQuelle.ValueMember = ""
         Me.txtQuelle.VisibleColumns = CType(resources.GetObject("txtQuelle.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1774,7 +1774,7 @@ Partial Class Gruppenbeobachtung
         Me.tlpAllgemein.SetColumnSpan(Me.txtBeobachter, 3)
         Me.txtBeobachter.DataFilter = ""
         Me.txtBeobachter.DataTable = Nothing
-        Me.txtBeobachter.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DualGrid
+        Me.txtBeobachter.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtBeobachter.DisplayMember = ""
         Me.txtBeobachter.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtBeobachter.ExcludeSearchColumns = CType(resources.GetObject("txtBeobachter.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -1822,7 +1822,7 @@ Partial Class Gruppenbeobachtung
         Me.txtBeobachter.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBeobachter.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtBeobachter.Ticks = CType(0, Long)
-        Me.txtBeobachter.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.TextBoxButton
+        Me.txtBeobachter.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtBeobachter.Value = ""
         Me.txtBeobachter.ValueMember = ""
         Me.txtBeobachter.VisibleColumns = CType(resources.GetObject("txtBeobachter.VisibleColumns"), System.Collections.Generic.List(Of String))

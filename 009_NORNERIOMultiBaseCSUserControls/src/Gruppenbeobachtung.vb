@@ -124,13 +124,13 @@ Partial Public Class Gruppenbeobachtung
   ''' Assigning a new strip detaches the handlers from the old one and attaches them to the new one.
   ''' Setting the field to Nothing leaves the handlers unbound.
   ''' </summary>
-  Private WithEvents _ContextMenu_Datum As ContextMenuStrip
-  Private WithEvents _ContextMenu_Ort As ContextMenuStrip
-  Private WithEvents _ContextMenu_BeobachtungAdd As ContextMenuStrip
-  Private WithEvents _ContextMenu_BeobachtungAddNegativ As ContextMenuStrip
-  Private WithEvents _ContextMenu_BeobachtungAddNichtKartiert As ContextMenuStrip
-  Private WithEvents _ContextMenu_Allgemein As ContextMenuStrip
-  Private WithEvents _ContextMenu_List As ContextMenuStrip
+  Private WithEvents _ContextMenu_Datum As New ContextMenuStrip
+  Private WithEvents _ContextMenu_Ort As New ContextMenuStrip
+  Private WithEvents _ContextMenu_BeobachtungAdd As New ContextMenuStrip
+  Private WithEvents _ContextMenu_BeobachtungAddNegativ As New ContextMenuStrip
+  Private WithEvents _ContextMenu_BeobachtungAddNichtKartiert As New ContextMenuStrip
+  Private WithEvents _ContextMenu_Allgemein As New ContextMenuStrip
+  Private WithEvents _ContextMenu_List As New ContextMenuStrip
 
   ''' <summary>
   ''' The leading digit of each menu number marks its menu: 1 date, 2 general, 3 location, 4 adding

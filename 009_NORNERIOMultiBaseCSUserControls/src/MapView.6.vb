@@ -83,7 +83,7 @@ Partial Public Class MapView
                     '' Bei Überlauf oder wenn letztes Element hinzufügen
                     If cIDs.Length > MaxLength OrElse i = _Layer_GUID_Daten(Layer).Count - 1 Then
                         Beobachtungen.DatasetTyp = clsBeobachtungen.eDatasetTyp.tblDatenWithJoinsAndOrtsdaten
-                        Beobachtungen.WhereClause = "GUID_Daten IN (" & cIDs.ToString & ")"
+                        Beobachtungen.WhereClause = "tblDaten.GUID_Daten IN (" & cIDs.ToString & ")"
                         cIDs.Clear()
                         Dataset = Beobachtungen.Dataset
                         Dim hs As New HashSet(Of Integer)

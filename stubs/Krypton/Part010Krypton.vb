@@ -18,7 +18,7 @@ Namespace ComponentFactory.Krypton.Toolkit
         ControlAlternate = 24
         ButtonListItem = 25
         GridListContentSheet = 26
-        HeaderPrimary = 27
+        HeaderPrimary = 27 : HeaderSecondary = 38
         FormMain = 28
         GridBackgroundSparkle = 29
         GridListCustom3 = 30

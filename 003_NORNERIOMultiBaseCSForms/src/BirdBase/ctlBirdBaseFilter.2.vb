@@ -47,13 +47,13 @@ Partial Public Class ctlBirdBaseFilter
 
         Get
             If _frmSearchOrte Is Nothing Then
-                If Application.Objects.Exists(clsApplication_Objects.eObjects.Orte) = False Then
+                If Application.Objects.Exists(clsApplication_Objects.eObjects.SearchOrt) = False Then
                     Dim frms As New NORNERIO.MultiBaseCS.UserControls.frmSearchOrte(Application, "", "")
-                    Application.Objects.AddObject(clsApplication_Objects.eObjects.Orte, frms)
+                    Application.Objects.AddObject(clsApplication_Objects.eObjects.SearchOrt, frms)
                 End If
                 ' Once cached here, later changes to the Orte entry in Application.Objects are not
                 ' seen by this control.
-                _frmSearchOrte = Application.Objects.GetObject(clsApplication_Objects.eObjects.Orte)
+                _frmSearchOrte = Application.Objects.GetObject(clsApplication_Objects.eObjects.SearchOrt)
             End If
             With _frmSearchOrte
                 .Include_Regionen = True
@@ -80,11 +80,11 @@ Partial Public Class ctlBirdBaseFilter
     ''' </summary>
     Private ReadOnly Property SearchRegionen() As NORNERIO.MultiBaseCS.UserControls.frmSearchRegion
         Get
-            If Application.Objects.Exists(clsApplication_Objects.eObjects.Regionen) = False Then
+            If Application.Objects.Exists(clsApplication_Objects.eObjects.SearchRegion) = False Then
                 Dim frms As New NORNERIO.MultiBaseCS.UserControls.frmSearchRegion(Application)
-                Application.Objects.AddObject(clsApplication_Objects.eObjects.Regionen, frms)
+                Application.Objects.AddObject(clsApplication_Objects.eObjects.SearchRegion, frms)
             End If
-            Return Application.Objects.GetObject(clsApplication_Objects.eObjects.Regionen)
+            Return Application.Objects.GetObject(clsApplication_Objects.eObjects.SearchRegion)
         End Get
     End Property
 

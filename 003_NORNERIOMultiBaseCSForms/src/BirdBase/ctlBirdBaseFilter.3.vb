@@ -14,7 +14,7 @@ Partial Public Class ctlBirdBaseFilter
     ''' This must be set before Init, RefreshForm or ResetOptionen is called. Only Init checks it
     ''' for Nothing, and CheckCombo dereferences it directly.
     ''' </summary>
-    Public Property Application As clsApplication
+    ' set aside: the same property stands in ctlBirdBaseFilter.vb: Public Property Application As clsApplication
 #End Region
 
 #Region "Methoden"
@@ -127,7 +127,7 @@ Partial Public Class ctlBirdBaseFilter
             ' string form before the lookup and AddValue.
             If clsGlobalFunctions.GUID_Empty(sValue) Then sValue = System.Guid.Empty.ToString
 
-            ComboDatasetTyp = clsComboBoxDatasets.eComboDatasetTyp.BeringerBirdBase
+            ComboDatasetTyp = clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Beringer
 
             ' The ringer table is reloaded when the control has none yet or when its dataset is no
             ' longer cached; otherwise the existing table is kept and only its added values are
@@ -140,14 +140,14 @@ Partial Public Class ctlBirdBaseFilter
                 VisibleColumns.Add("BeobachterBirdBase")
 
                 With Me.txtBeringer
-                    .Type = Standard.Controls.FilterTextBox.eType.ComboBox
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(ComboDatasetTyp, True, , cID_Modul), "BeobachterBirdBase", Application.NetObjects.ComboBoxDatasets.ValueMember(ComboDatasetTyp), VisibleColumns)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
 
             Else
-                Application.NetObjects.ComboBoxDatasets.ClearValues(Me.txtBeringer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BeringerBirdBase)
+                Application.NetObjects.ComboBoxDatasets.ClearValues(Me.txtBeringer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Beringer)
             End If
 
             ' The current value is added to the table if it is missing, so the assignment at the
@@ -168,14 +168,14 @@ Partial Public Class ctlBirdBaseFilter
         If Control Is txtHerkunft Then
             If clsGlobalFunctions.GUID_Empty(sValue) Then sValue = System.Guid.Empty.ToString()
 
-            ComboDatasetTyp = clsComboBoxDatasets.eComboDatasetTyp.HerkunftBirdBase
+            ComboDatasetTyp = clsComboBoxDatasets.eComboDatasetTyp.Herkunft
 
             If Me.txtHerkunft.DataTable Is Nothing Or Application.NetObjects.ComboBoxDatasets.InCache(ComboDatasetTyp) = False Then
                 VisibleColumns.Clear()
                 VisibleColumns.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(ComboDatasetTyp))
 
                 With Me.txtHerkunft
-                    .Type = Standard.Controls.FilterTextBox.eType.ComboBox
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(ComboDatasetTyp, True, , cID_Modul), Application.NetObjects.ComboBoxDatasets.DisplayMember(ComboDatasetTyp), Application.NetObjects.ComboBoxDatasets.ValueMember(ComboDatasetTyp), VisibleColumns)
                     .IsShowAllIfOnlyOneLeft = True
@@ -202,8 +202,8 @@ Partial Public Class ctlBirdBaseFilter
             ' This checks the Birds species dataset returned by GetArtenComboDatasetTyp, while the
             ' rebuild test below checks ArtBirdBaseSpez; both checks feed into whether the species
             ' table is thrown away and reloaded.
-            If Application.NetObjects.ComboBoxDatasets.InCache(Application.NetObjects.ComboBoxDatasets.GetArtenComboDatasetTyp(BaseClasses.clsEnums.eKategorie.Birds)) = False Or
-                        Application.NetObjects.ComboBoxDatasets.HasChangedKey(Application.NetObjects.ComboBoxDatasets.GetArtenComboDatasetTyp(BaseClasses.clsEnums.eKategorie.Birds)) Then
+            If Application.NetObjects.ComboBoxDatasets.InCache(Application.NetObjects.ComboBoxDatasets.GetArtenComboDatasetTyp(BaseClasses.clsEnums.eKategorie.Voegel)) = False Or
+                        Application.NetObjects.ComboBoxDatasets.HasChangedKey(Application.NetObjects.ComboBoxDatasets.GetArtenComboDatasetTyp(BaseClasses.clsEnums.eKategorie.Voegel)) Then
                 Me.txtArt.ClearDataTable()
             End If
 
@@ -218,18 +218,18 @@ Partial Public Class ctlBirdBaseFilter
 
             ' A changed key forces a reload even when the table still exists. Or (not OrElse)
             ' evaluates every operand, so InCache and HasChangedKey are always called.
-            If Me.txtArt.DataTable Is Nothing Or Application.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.ArtBirdBaseSpez) = False Or
-                        Application.NetObjects.ComboBoxDatasets.HasChangedKey(Application.NetObjects.ComboBoxDatasets.GetArtenComboDatasetTyp(BaseClasses.clsEnums.eKategorie.Birds)) Then
+            If Me.txtArt.DataTable Is Nothing Or Application.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Voegel) = False Or
+                        Application.NetObjects.ComboBoxDatasets.HasChangedKey(Application.NetObjects.ComboBoxDatasets.GetArtenComboDatasetTyp(BaseClasses.clsEnums.eKategorie.Voegel)) Then
                 VisibleColumns.Clear()
                 VisibleColumns.Add(DisplayMember)
                 With Me.txtArt
-                    .Type = Standard.Controls.FilterTextBox.eType.ComboBox
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     ' Only species with a non-empty Art_Kuerzel_BirdBase are listed. A stored
                     ' species without that code reaches the table only through AddValue below.
-                    .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(ComboDatasetTyp:=clsComboBoxDatasets.eComboDatasetTyp.ArtBirdBaseSpez, NurBestand:=True, Kategorie:=BaseClasses.clsEnums.eKategorie.Birds, ID_Modul:=cID_Modul, Filter:="Art_Kuerzel_BirdBase <> ''"),
+                    .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(ComboDatasetTyp:=clsComboBoxDatasets.eComboDatasetTyp.Voegel, ID_Kategorie:=BaseClasses.clsEnums.eKategorie.Voegel, ID_AddIn:=cID_Modul, RowFilterExtended:="Art_Kuerzel_BirdBase <> ''"),
                         DisplayMember:=DisplayMember,
-                        ValueMember:=Application.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.ArtBirdBaseSpez),
+                        ValueMember:=Application.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Voegel),
                         VisibleColumns:=VisibleColumns)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
@@ -241,7 +241,7 @@ Partial Public Class ctlBirdBaseFilter
                 Me.txtArt.VisibleColumns = VisibleColumns
                 ' Values added by earlier calls are dropped before the current value is checked
                 ' again.
-                Application.NetObjects.ComboBoxDatasets.ClearValues(Me.txtArt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.ArtBirdBaseSpez)
+                Application.NetObjects.ComboBoxDatasets.ClearValues(Me.txtArt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Voegel)
             End If
 
             ' The display member is only reassigned when it differs, which avoids needless
@@ -250,8 +250,8 @@ Partial Public Class ctlBirdBaseFilter
                 Me.txtArt.DisplayMember = DisplayMember
             End If
 
-            If Application.NetObjects.ComboBoxDatasets.ContainsValue(Me.txtArt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.ArtBirdBaseSpez, sValue) = False Then
-                Application.NetObjects.ComboBoxDatasets.AddValue(Me.txtArt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.ArtBirdBaseSpez, sValue)
+            If Application.NetObjects.ComboBoxDatasets.ContainsValue(Me.txtArt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Voegel, sValue) = False Then
+                Application.NetObjects.ComboBoxDatasets.AddValue(Me.txtArt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Voegel, sValue)
             End If
 
             If Me.txtArt.MustRefresh Then
@@ -272,21 +272,21 @@ Partial Public Class ctlBirdBaseFilter
             ' Nothing. A cache change never reloads it here; later calls only run ClearValues.
             If Me.txtSonderkennzeichenArt.DataTable Is Nothing Then
                 VisibleColumns.Clear()
-                VisibleColumns.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.SonderkennzeichenArten))
+                VisibleColumns.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_ArtSonderkennteichen))
                 With Me.txtSonderkennzeichenArt
-                    .Type = Standard.Controls.FilterTextBox.eType.ComboBox
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.SonderkennzeichenArten, True, , cID_Modul),
-                    Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.SonderkennzeichenArten),
-                    Application.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.SonderkennzeichenArten), VisibleColumns)
+                    .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_ArtSonderkennteichen, True, , cID_Modul),
+                    Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_ArtSonderkennteichen),
+                    Application.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_ArtSonderkennteichen), VisibleColumns)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
-                Application.NetObjects.ComboBoxDatasets.ClearValues(Me.txtSonderkennzeichenArt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.SonderkennzeichenArten)
+                Application.NetObjects.ComboBoxDatasets.ClearValues(Me.txtSonderkennzeichenArt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_ArtSonderkennteichen)
             End If
 
-            If Application.NetObjects.ComboBoxDatasets.ContainsValue(Me.txtSonderkennzeichenArt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.SonderkennzeichenArten, sValue) = False Then
-                Application.NetObjects.ComboBoxDatasets.AddValue(Me.txtSonderkennzeichenArt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.SonderkennzeichenArten, sValue)
+            If Application.NetObjects.ComboBoxDatasets.ContainsValue(Me.txtSonderkennzeichenArt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_ArtSonderkennteichen, sValue) = False Then
+                Application.NetObjects.ComboBoxDatasets.AddValue(Me.txtSonderkennzeichenArt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_ArtSonderkennteichen, sValue)
             End If
 
             If Me.txtSonderkennzeichenArt.MustRefresh Then
@@ -304,21 +304,21 @@ Partial Public Class ctlBirdBaseFilter
 
             If Me.txtSonderkennzeichenInhalt.DataTable Is Nothing Then
                 VisibleColumns.Clear()
-                VisibleColumns.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.SonderkennzeichenInhalte))
+                VisibleColumns.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_InhaltSonderkennteichen))
                 With Me.txtSonderkennzeichenInhalt
-                    .Type = Standard.Controls.FilterTextBox.eType.ComboBox
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.SonderkennzeichenInhalte, True, , cID_Modul),
-                                Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.SonderkennzeichenInhalte),
-                                Application.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.SonderkennzeichenInhalte), VisibleColumns)
+                    .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_InhaltSonderkennteichen, True, , cID_Modul),
+                                Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_InhaltSonderkennteichen),
+                                Application.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_InhaltSonderkennteichen), VisibleColumns)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
-                Application.NetObjects.ComboBoxDatasets.ClearValues(Me.txtSonderkennzeichenInhalt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.SonderkennzeichenInhalte)
+                Application.NetObjects.ComboBoxDatasets.ClearValues(Me.txtSonderkennzeichenInhalt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_InhaltSonderkennteichen)
             End If
 
-            If Application.NetObjects.ComboBoxDatasets.ContainsValue(Me.txtSonderkennzeichenInhalt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.SonderkennzeichenInhalte, sValue) = False Then
-                Application.NetObjects.ComboBoxDatasets.AddValue(Me.txtSonderkennzeichenInhalt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.SonderkennzeichenInhalte, sValue)
+            If Application.NetObjects.ComboBoxDatasets.ContainsValue(Me.txtSonderkennzeichenInhalt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_InhaltSonderkennteichen, sValue) = False Then
+                Application.NetObjects.ComboBoxDatasets.AddValue(Me.txtSonderkennzeichenInhalt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_InhaltSonderkennteichen, sValue)
             End If
 
             If Me.txtSonderkennzeichenInhalt.MustRefresh Then
@@ -335,21 +335,21 @@ Partial Public Class ctlBirdBaseFilter
 
             If Me.txtFundTypDetail.DataTable Is Nothing Then
                 VisibleColumns.Clear()
-                VisibleColumns.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.FundtypenDetail))
+                VisibleColumns.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.FundTyp))
                 With Me.txtFundTypDetail
-                    .Type = Standard.Controls.FilterTextBox.eType.ComboBox
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FundtypenDetail, True, , cID_Modul),
-                                Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.FundtypenDetail),
-                                Application.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FundtypenDetail), VisibleColumns)
+                    .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FundTyp, True, , cID_Modul),
+                                Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.FundTyp),
+                                Application.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FundTyp), VisibleColumns)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
-                Application.NetObjects.ComboBoxDatasets.ClearValues(Me.txtFundTypDetail.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FundtypenDetail)
+                Application.NetObjects.ComboBoxDatasets.ClearValues(Me.txtFundTypDetail.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FundTyp)
             End If
 
-            If Application.NetObjects.ComboBoxDatasets.ContainsValue(Me.txtFundTypDetail.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FundtypenDetail, sValue) = False Then
-                Application.NetObjects.ComboBoxDatasets.AddValue(Me.txtFundTypDetail.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FundtypenDetail, sValue)
+            If Application.NetObjects.ComboBoxDatasets.ContainsValue(Me.txtFundTypDetail.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FundTyp, sValue) = False Then
+                Application.NetObjects.ComboBoxDatasets.AddValue(Me.txtFundTypDetail.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FundTyp, sValue)
             End If
 
             If Me.txtFundTypDetail.MustRefresh Then
@@ -366,21 +366,21 @@ Partial Public Class ctlBirdBaseFilter
 
             If Me.txtFundursache.DataTable Is Nothing Then
                 VisibleColumns.Clear()
-                VisibleColumns.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Fundursachen))
+                VisibleColumns.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Fundursache))
                 With Me.txtFundursache
-                    .Type = Standard.Controls.FilterTextBox.eType.ComboBox
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Fundursachen, True, , cID_Modul),
-                                Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Fundursachen),
-                                Application.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Fundursachen), VisibleColumns)
+                    .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Fundursache, True, , cID_Modul),
+                                Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Fundursache),
+                                Application.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Fundursache), VisibleColumns)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
-                Application.NetObjects.ComboBoxDatasets.ClearValues(Me.txtFundursache.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Fundursachen)
+                Application.NetObjects.ComboBoxDatasets.ClearValues(Me.txtFundursache.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Fundursache)
             End If
 
-            If Application.NetObjects.ComboBoxDatasets.ContainsValue(Me.txtFundursache.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Fundursachen, sValue) = False Then
-                Application.NetObjects.ComboBoxDatasets.AddValue(Me.txtFundursache.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Fundursachen, sValue)
+            If Application.NetObjects.ComboBoxDatasets.ContainsValue(Me.txtFundursache.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Fundursache, sValue) = False Then
+                Application.NetObjects.ComboBoxDatasets.AddValue(Me.txtFundursache.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Fundursache, sValue)
             End If
 
             If Me.txtFundursache.MustRefresh Then
@@ -397,21 +397,21 @@ Partial Public Class ctlBirdBaseFilter
 
             If Me.txtFundzustand.DataTable Is Nothing Then
                 VisibleColumns.Clear()
-                VisibleColumns.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Fundzustaende))
+                VisibleColumns.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Fundzustand))
                 With Me.txtFundzustand
-                    .Type = Standard.Controls.FilterTextBox.eType.ComboBox
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Fundzustaende, True, , cID_Modul),
-                                Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Fundzustaende),
-                                Application.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Fundzustaende), VisibleColumns)
+                    .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Fundzustand, True, , cID_Modul),
+                                Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Fundzustand),
+                                Application.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Fundzustand), VisibleColumns)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
-                Application.NetObjects.ComboBoxDatasets.ClearValues(Me.txtFundzustand.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Fundzustaende)
+                Application.NetObjects.ComboBoxDatasets.ClearValues(Me.txtFundzustand.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Fundzustand)
             End If
 
-            If Application.NetObjects.ComboBoxDatasets.ContainsValue(Me.txtFundzustand.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Fundzustaende, sValue) = False Then
-                Application.NetObjects.ComboBoxDatasets.AddValue(Me.txtFundzustand.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Fundzustaende, sValue)
+            If Application.NetObjects.ComboBoxDatasets.ContainsValue(Me.txtFundzustand.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Fundzustand, sValue) = False Then
+                Application.NetObjects.ComboBoxDatasets.AddValue(Me.txtFundzustand.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Fundzustand, sValue)
             End If
 
             If Me.txtFundzustand.MustRefresh Then
@@ -428,21 +428,21 @@ Partial Public Class ctlBirdBaseFilter
 
             If Me.txtErrorCode.DataTable Is Nothing Then
                 VisibleColumns.Clear()
-                VisibleColumns.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.ErrorCode))
+                VisibleColumns.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Korrekturtypen))
                 With Me.txtErrorCode
-                    .Type = Standard.Controls.FilterTextBox.eType.ComboBox
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.ErrorCode, True, , cID_Modul),
-                                Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.ErrorCode),
-                                Application.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.ErrorCode), VisibleColumns)
+                    .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Korrekturtypen, True, , cID_Modul),
+                                Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Korrekturtypen),
+                                Application.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Korrekturtypen), VisibleColumns)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
-                Application.NetObjects.ComboBoxDatasets.ClearValues(Me.txtErrorCode.DataTable, clsComboBoxDatasets.eComboDatasetTyp.ErrorCode)
+                Application.NetObjects.ComboBoxDatasets.ClearValues(Me.txtErrorCode.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Korrekturtypen)
             End If
 
-            If Application.NetObjects.ComboBoxDatasets.ContainsValue(Me.txtErrorCode.DataTable, clsComboBoxDatasets.eComboDatasetTyp.ErrorCode, sValue) = False Then
-                Application.NetObjects.ComboBoxDatasets.AddValue(Me.txtErrorCode.DataTable, clsComboBoxDatasets.eComboDatasetTyp.ErrorCode, sValue)
+            If Application.NetObjects.ComboBoxDatasets.ContainsValue(Me.txtErrorCode.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Korrekturtypen, sValue) = False Then
+                Application.NetObjects.ComboBoxDatasets.AddValue(Me.txtErrorCode.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Korrekturtypen, sValue)
             End If
 
             If Me.txtErrorCode.MustRefresh Then

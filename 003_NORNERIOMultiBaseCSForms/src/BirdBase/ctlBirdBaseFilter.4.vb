@@ -141,7 +141,7 @@ Partial Public Class ctlBirdBaseFilter
 
         Columns.Add("Ringserie")
         With txtRingserie
-            .Type = FilterTextBox.eType.Liste
+            .Type = FilterTextBox.eType.DropDownList
             .IsReadOnly = False
             .OwnerForm = ParentForm
             .ValueMember = "GUID_Ringserie"
@@ -170,11 +170,11 @@ Partial Public Class ctlBirdBaseFilter
         End Select
 
         Columns.Clear()
-        Columns.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Zentralen))
+        Columns.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Zentralen))
         With txtZentrale
-            .Type = FilterTextBox.eType.Liste
+            .Type = FilterTextBox.eType.DropDownList
             .OwnerForm = ParentForm
-            .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Zentralen, True, 0, cID_Modul, FillDatString, ""), Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Zentralen), Application.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Zentralen), Columns)
+            .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Zentralen, True, 0, cID_Modul, FillDatString, ""), Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Zentralen), Application.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Zentralen), Columns)
             .IsShowAllIfOnlyOneLeft = True
         End With
 

@@ -47,7 +47,7 @@ Namespace BirdBase
 			Dim SonderkennzeichenFilter As New clsQueryBuilder
 			Dim FilterOrte As clsSpatialQuery_Orte
 			Dim Region As clsRegion
-			Dim FilterEditor As New clsEditDataOrt
+			' set aside (clsEditDataOrt is not yet in the build): Dim FilterEditor As New clsEditDataOrt
 			Dim Sep As String()
 			Dim RingnummerFilterTemp As String = ""
 			Dim RingnummerAliasFilterTemp As String = ""
@@ -84,7 +84,7 @@ Namespace BirdBase
 			tmpRingnummer.Clear()
 			If Ringnummer <> "" Then
 				Select Case Application.Database.DBMS
-					Case eDBMS.DBMS_Access, eDBMS.DBMS_SQLServer
+					Case eDBMS.eAccess, eDBMS.eSQLServer
 						' Access and SQL Server wrap both sides in UPPER so the match ignores
 						' case, while other systems compare the value as entered. A '*' typed by
 						' the user becomes the SQL wildcard '%', so "AB12*" becomes LIKE 'AB12%'.
@@ -98,7 +98,7 @@ Namespace BirdBase
 				' starts with AND.
 				If tmpRingnummer.Length > 0 Then tmpRingnummer.Append(" AND ")
 				Select Case Application.Database.DBMS
-					Case eDBMS.DBMS_Access, eDBMS.DBMS_SQLServer
+					Case eDBMS.eAccess, eDBMS.eSQLServer
 						tmpRingnummer.Append("UPPER(tblDaten.Ringserie) LIKE UPPER('" & Ringserie.Replace("*", "%") & "')")
 					Case Else
 						tmpRingnummer.Append("tblDaten.Ringserie LIKE '" & Ringserie.Replace("*", "%") & "'")
@@ -107,7 +107,7 @@ Namespace BirdBase
 			If ZentraleFilter <> "" Then
 				If tmpRingnummer.Length > 0 Then tmpRingnummer.Append(" AND ")
 				Select Case Application.Database.DBMS
-					Case eDBMS.DBMS_Access, eDBMS.DBMS_SQLServer
+					Case eDBMS.eAccess, eDBMS.eSQLServer
 						' The IN list is upper-cased to match the upper-cased column.
 						tmpRingnummer.Append("UPPER(tblDaten.Zentrale) IN (" & ZentraleFilter.ToUpper & ")")
 					Case Else
@@ -124,7 +124,7 @@ Namespace BirdBase
 			If chkSearchAliasRingnummern.Checked Then
 				If Ringnummer <> "" Then
 					Select Case Application.Database.DBMS
-						Case eDBMS.DBMS_Access, eDBMS.DBMS_SQLServer
+						Case eDBMS.eAccess, eDBMS.eSQLServer
 							tmpRingnummer.Append("UPPER(tblRingnummerAlias.Ringnummer) LIKE UPPER('" & Ringnummer.Replace("*", "%") & "')")
 							tmpRingnummerAlias.Append("UPPER(tblRingnummerAlias.Alias_Ringnummer) LIKE UPPER('" & Ringnummer.Replace("*", "%") & "')")
 						Case Else
@@ -134,7 +134,7 @@ Namespace BirdBase
 				End If
 				If Ringserie <> "" Then
 					Select Case Application.Database.DBMS
-						Case eDBMS.DBMS_Access, eDBMS.DBMS_SQLServer
+						Case eDBMS.eAccess, eDBMS.eSQLServer
 							If tmpRingnummer.Length > 0 Then tmpRingnummer.Append(" AND ")
 							tmpRingnummer.Append("UPPER(tblRingnummerAlias.Ringserie) LIKE UPPER('" & Ringserie.Replace("*", "%") & "')")
 							If tmpRingnummerAlias.Length > 0 Then tmpRingnummerAlias.Append(" AND ")
@@ -148,7 +148,7 @@ Namespace BirdBase
 				End If
 				If ZentraleFilter <> "" Then
 					Select Case Application.Database.DBMS
-						Case eDBMS.DBMS_Access, eDBMS.DBMS_SQLServer
+						Case eDBMS.eAccess, eDBMS.eSQLServer
 							If tmpRingnummer.Length > 0 Then tmpRingnummer.Append(" AND ")
 							tmpRingnummer.Append("UPPER(tblRingnummerAlias.Zentrale) IN (" & ZentraleFilter.ToUpper & ")")
 							If tmpRingnummerAlias.Length > 0 Then tmpRingnummerAlias.Append(" AND ")
@@ -178,7 +178,7 @@ Namespace BirdBase
 			End If
 
 			Select Case Application.Database.DBMS
-				Case eDBMS.DBMS_Access, eDBMS.DBMS_SQLServer
+				Case eDBMS.eAccess, eDBMS.eSQLServer
 					If txtAktenzeichen.Value.Trim <> "" Then RingnummerFilter.AddQuery("UPPER(tblDatenZusatz.Aktenzeichen) LIKE UPPER('" & txtAktenzeichen.Value.Replace("*", "%").Replace("'", "''") & "')")
 					If txtOrtsbezeichnung.Value.Trim <> "" Then RingnummerFilter.AddQuery("UPPER(tblDaten.Ortsbezeichnung) LIKE UPPER('" & txtOrtsbezeichnung.Value.Replace("*", "%").Replace("'", "''") & "')")
 				Case Else
@@ -191,7 +191,7 @@ Namespace BirdBase
 			If txtSonderkennzeichenInhalt.Value.Trim <> "0" Then SonderkennzeichenFilter.AddQuery("tblRingnummerAlias.ID_InhaltSonderkennzeichen=" & txtSonderkennzeichenInhalt.Value)
 
 			Select Case Application.Database.DBMS
-				Case eDBMS.DBMS_Access, eDBMS.DBMS_SQLServer
+				Case eDBMS.eAccess, eDBMS.eSQLServer
 					If txtSonderkennzeichen.Value.Trim <> "" Then SonderkennzeichenFilter.AddQuery("UPPER(tblRingnummerAlias.Sonderkennzeichen) LIKE UPPER('" & txtSonderkennzeichen.Value.Replace("*", "%").Replace("'", "''") & "')")
 				Case Else
 					If txtSonderkennzeichen.Value.Trim <> "" Then SonderkennzeichenFilter.AddQuery("tblRingnummerAlias.Sonderkennzeichen LIKE '" & txtSonderkennzeichen.Value.Replace("*", "%").Replace("'", "''") & "'")
@@ -210,9 +210,9 @@ Namespace BirdBase
 			' Alle adds no condition. Recoveries are every find type other than ringing.
 			Select Case txtFundtyp.Value
 				Case eFundtypGrob.NurBeringungen
-					RingnummerFilter.AddQuery("tblDaten.ID_Fundtyp=" & eFundtypDetail.Beringung)
+					RingnummerFilter.AddQuery("tblDaten.ID_Fundtyp=" & BaseClasses.clsEnums.eFundTyp.Beringung)
 				Case eFundtypGrob.NurWiederfunde
-					RingnummerFilter.AddQuery("tblDaten.ID_Fundtyp <> " & eFundtypDetail.Beringung)
+					RingnummerFilter.AddQuery("tblDaten.ID_Fundtyp <> " & BaseClasses.clsEnums.eFundTyp.Beringung)
 			End Select
 			' The place GUID is kept in Tag, while Value only holds the display text.
 			If txtReferenzort.Tag IsNot Nothing Then
@@ -231,12 +231,12 @@ Namespace BirdBase
 					' condition is added only when flagging succeeded, and the outer query must
 					' join tblFilterOrte.
 					FilterOrte.ClearFilterTable()
-					With FilterEditor
-						.Application = Application
-						.GUIDs_Ort = listGUIDs_Ort
-						.EditMode = eEditDataModeOrte.m34Ort
-						If .EditData Then RingnummerFilter.AddQuery("tblFilterOrte.Flag_Filter=1")
-					End With
+					' set aside (clsEditDataOrt is not yet in the build): With FilterEditor
+						' set aside (clsEditDataOrt is not yet in the build): .Application = Application
+						' set aside (clsEditDataOrt is not yet in the build): .GUIDs_Ort = listGUIDs_Ort
+						' set aside (clsEditDataOrt is not yet in the build): .EditMode = eEditDataModeOrte.FilterOn
+						' set aside (clsEditDataOrt is not yet in the build): If .EditData Then RingnummerFilter.AddQuery("tblFilterOrte.Flag_Filter=1")
+					' set aside (clsEditDataOrt is not yet in the build): End With
 				End If
 			End If
 			If txtDatum.Value.Trim <> "" Then
@@ -402,9 +402,9 @@ Namespace BirdBase
 						' The ring series box holds either a GUID or text, depending on its Type,
 						' so the reset value must match that type.
 						Select Case txtRingserie.Type
-							Case FilterTextBox.eType.GUID
+							Case FilterTextBox.eType.DropDownList
 								txtRingserie.Value = System.Guid.Empty.ToString
-							Case FilterTextBox.eType.String
+							Case FilterTextBox.eType.Entry
 								txtRingserie.Value = "- keine Auswahl -"
 						End Select
 						e.Handled = True

@@ -90,11 +90,11 @@ Partial Class ctlBirdBaseFilter
         Me.txtAktenzeichen.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAktenzeichen.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAktenzeichen.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAktenzeichen.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.OpenFile
+        Me.txtAktenzeichen.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAktenzeichen.ButtonTabStop = False
         Me.txtAktenzeichen.ButtonToolTip = ""
         Me.txtAktenzeichen.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
-        Me.txtAktenzeichen.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Warning
+        Me.txtAktenzeichen.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
         Me.txtAktenzeichen.ContextMenuInt = Nothing
         Me.txtAktenzeichen.DisplayMember = ""
         Me.txtAktenzeichen.DisplayText = ""
@@ -136,7 +136,7 @@ Partial Class ctlBirdBaseFilter
         Me.txtAktenzeichen.TextColor = System.Drawing.Color.Black
         Me.txtAktenzeichen.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAktenzeichen.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtAktenzeichen.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtAktenzeichen.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAktenzeichen.Value = ""
         Me.txtAktenzeichen.ValueMember = ""
         '
@@ -148,11 +148,11 @@ Partial Class ctlBirdBaseFilter
         Me.txtRingnummer.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtRingnummer.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtRingnummer.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtRingnummer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.OpenFile
+        Me.txtRingnummer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtRingnummer.ButtonTabStop = False
         Me.txtRingnummer.ButtonToolTip = ""
         Me.txtRingnummer.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
-        Me.txtRingnummer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Warning
+        Me.txtRingnummer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
         Me.txtRingnummer.ContextMenuInt = Nothing
         Me.txtRingnummer.DisplayMember = ""
         Me.txtRingnummer.DisplayText = ""
@@ -194,7 +194,7 @@ Partial Class ctlBirdBaseFilter
         Me.txtRingnummer.TextColor = System.Drawing.Color.Black
         Me.txtRingnummer.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtRingnummer.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtRingnummer.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtRingnummer.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtRingnummer.Value = ""
         Me.txtRingnummer.ValueMember = ""
         '
@@ -207,7 +207,7 @@ Partial Class ctlBirdBaseFilter
         Me.txtRingserie.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtRingserie.DataFilter = ""
         Me.txtRingserie.DataTable = Nothing
-        Me.txtRingserie.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Competition
+        Me.txtRingserie.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtRingserie.DisplayMember = ""
         Me.txtRingserie.ExcludeSearchColumns = CType(resources.GetObject("txtRingserie.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtRingserie.InfoText = ""
@@ -252,7 +252,7 @@ Partial Class ctlBirdBaseFilter
         Me.txtRingserie.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtRingserie.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtRingserie.Ticks = CType(0, Long)
-        Me.txtRingserie.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.StringList
+        Me.txtRingserie.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtRingserie.Value = ""
         Me.txtRingserie.ValueMember = ""
         Me.txtRingserie.VisibleColumns = CType(resources.GetObject("txtRingserie.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -267,7 +267,7 @@ Partial Class ctlBirdBaseFilter
         Me.txtZentrale.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtZentrale.DataFilter = ""
         Me.txtZentrale.DataTable = Nothing
-        Me.txtZentrale.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Competition
+        Me.txtZentrale.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtZentrale.DisplayMember = ""
         Me.txtZentrale.ExcludeSearchColumns = CType(resources.GetObject("txtZentrale.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtZentrale.InfoText = ""
@@ -312,7 +312,7 @@ Partial Class ctlBirdBaseFilter
         Me.txtZentrale.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtZentrale.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtZentrale.Ticks = CType(0, Long)
-        Me.txtZentrale.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.StringList
+        Me.txtZentrale.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtZentrale.Value = ""
         Me.txtZentrale.ValueMember = ""
         Me.txtZentrale.VisibleColumns = CType(resources.GetObject("txtZentrale.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -326,11 +326,11 @@ Partial Class ctlBirdBaseFilter
         Me.txtZentralenTyp.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtZentralenTyp.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtZentralenTyp.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtZentralenTyp.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.OpenFile
+        Me.txtZentralenTyp.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtZentralenTyp.ButtonTabStop = False
         Me.txtZentralenTyp.ButtonToolTip = ""
         Me.txtZentralenTyp.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtZentralenTyp.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Warning
+        Me.txtZentralenTyp.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
         Me.txtZentralenTyp.ContextMenuInt = Nothing
         Me.txtZentralenTyp.DisplayMember = ""
         Me.txtZentralenTyp.DisplayText = ""
@@ -372,7 +372,7 @@ Partial Class ctlBirdBaseFilter
         Me.txtZentralenTyp.TextColor = System.Drawing.Color.Black
         Me.txtZentralenTyp.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtZentralenTyp.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtZentralenTyp.Type = NORNERIO.Standard.Controls.Eingabe.eType.CheckList
+        Me.txtZentralenTyp.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.txtZentralenTyp.Value = ""
         Me.txtZentralenTyp.ValueMember = ""
         '
@@ -384,11 +384,11 @@ Partial Class ctlBirdBaseFilter
         Me.txtSonderkennzeichen.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtSonderkennzeichen.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtSonderkennzeichen.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtSonderkennzeichen.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.OpenFile
+        Me.txtSonderkennzeichen.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtSonderkennzeichen.ButtonTabStop = False
         Me.txtSonderkennzeichen.ButtonToolTip = ""
         Me.txtSonderkennzeichen.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
-        Me.txtSonderkennzeichen.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Warning
+        Me.txtSonderkennzeichen.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
         Me.txtSonderkennzeichen.ContextMenuInt = Nothing
         Me.txtSonderkennzeichen.DisplayMember = ""
         Me.txtSonderkennzeichen.DisplayText = ""
@@ -430,7 +430,7 @@ Partial Class ctlBirdBaseFilter
         Me.txtSonderkennzeichen.TextColor = System.Drawing.Color.Black
         Me.txtSonderkennzeichen.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtSonderkennzeichen.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtSonderkennzeichen.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtSonderkennzeichen.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtSonderkennzeichen.Value = ""
         Me.txtSonderkennzeichen.ValueMember = ""
         '
@@ -443,7 +443,7 @@ Partial Class ctlBirdBaseFilter
         Me.txtSonderkennzeichenInhalt.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtSonderkennzeichenInhalt.DataFilter = ""
         Me.txtSonderkennzeichenInhalt.DataTable = Nothing
-        Me.txtSonderkennzeichenInhalt.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Competition
+        Me.txtSonderkennzeichenInhalt.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtSonderkennzeichenInhalt.DisplayMember = ""
         Me.txtSonderkennzeichenInhalt.ExcludeSearchColumns = CType(resources.GetObject("txtSonderkennzeichenInhalt.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtSonderkennzeichenInhalt.InfoText = ""
@@ -488,7 +488,7 @@ Partial Class ctlBirdBaseFilter
         Me.txtSonderkennzeichenInhalt.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtSonderkennzeichenInhalt.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtSonderkennzeichenInhalt.Ticks = CType(0, Long)
-        Me.txtSonderkennzeichenInhalt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.String
+        Me.txtSonderkennzeichenInhalt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Entry
         Me.txtSonderkennzeichenInhalt.Value = ""
         Me.txtSonderkennzeichenInhalt.ValueMember = ""
         Me.txtSonderkennzeichenInhalt.VisibleColumns = CType(resources.GetObject("txtSonderkennzeichenInhalt.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -503,7 +503,7 @@ Partial Class ctlBirdBaseFilter
         Me.txtSonderkennzeichenArt.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtSonderkennzeichenArt.DataFilter = ""
         Me.txtSonderkennzeichenArt.DataTable = Nothing
-        Me.txtSonderkennzeichenArt.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Competition
+        Me.txtSonderkennzeichenArt.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtSonderkennzeichenArt.DisplayMember = ""
         Me.txtSonderkennzeichenArt.ExcludeSearchColumns = CType(resources.GetObject("txtSonderkennzeichenArt.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtSonderkennzeichenArt.InfoText = ""
@@ -548,7 +548,7 @@ Partial Class ctlBirdBaseFilter
         Me.txtSonderkennzeichenArt.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtSonderkennzeichenArt.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtSonderkennzeichenArt.Ticks = CType(0, Long)
-        Me.txtSonderkennzeichenArt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.String
+        Me.txtSonderkennzeichenArt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Entry
         Me.txtSonderkennzeichenArt.Value = ""
         Me.txtSonderkennzeichenArt.ValueMember = ""
         Me.txtSonderkennzeichenArt.VisibleColumns = CType(resources.GetObject("txtSonderkennzeichenArt.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -592,11 +592,11 @@ Partial Class ctlBirdBaseFilter
         Me.txtFundtyp.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtFundtyp.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtFundtyp.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtFundtyp.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.OpenFile
+        Me.txtFundtyp.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtFundtyp.ButtonTabStop = False
         Me.txtFundtyp.ButtonToolTip = ""
         Me.txtFundtyp.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtFundtyp.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Warning
+        Me.txtFundtyp.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
         Me.txtFundtyp.ContextMenuInt = Nothing
         Me.txtFundtyp.DisplayMember = ""
         Me.txtFundtyp.DisplayText = ""
@@ -638,7 +638,7 @@ Partial Class ctlBirdBaseFilter
         Me.txtFundtyp.TextColor = System.Drawing.Color.Black
         Me.txtFundtyp.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtFundtyp.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtFundtyp.Type = NORNERIO.Standard.Controls.Eingabe.eType.CheckList
+        Me.txtFundtyp.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.txtFundtyp.Value = ""
         Me.txtFundtyp.ValueMember = ""
         '
@@ -650,11 +650,11 @@ Partial Class ctlBirdBaseFilter
         Me.txtOrtsbezeichnung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtOrtsbezeichnung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtOrtsbezeichnung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtOrtsbezeichnung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.OpenFile
+        Me.txtOrtsbezeichnung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtOrtsbezeichnung.ButtonTabStop = False
         Me.txtOrtsbezeichnung.ButtonToolTip = ""
         Me.txtOrtsbezeichnung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtOrtsbezeichnung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Warning
+        Me.txtOrtsbezeichnung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
         Me.txtOrtsbezeichnung.ContextMenuInt = Nothing
         Me.txtOrtsbezeichnung.DisplayMember = ""
         Me.txtOrtsbezeichnung.DisplayText = ""
@@ -696,7 +696,7 @@ Partial Class ctlBirdBaseFilter
         Me.txtOrtsbezeichnung.TextColor = System.Drawing.Color.Black
         Me.txtOrtsbezeichnung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtOrtsbezeichnung.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtOrtsbezeichnung.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtOrtsbezeichnung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtOrtsbezeichnung.Value = ""
         Me.txtOrtsbezeichnung.ValueMember = ""
         '
@@ -709,7 +709,7 @@ Partial Class ctlBirdBaseFilter
         Me.txtFundzustand.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtFundzustand.DataFilter = ""
         Me.txtFundzustand.DataTable = Nothing
-        Me.txtFundzustand.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Competition
+        Me.txtFundzustand.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtFundzustand.DisplayMember = ""
         Me.txtFundzustand.ExcludeSearchColumns = CType(resources.GetObject("txtFundzustand.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtFundzustand.InfoText = ""
@@ -754,7 +754,7 @@ Partial Class ctlBirdBaseFilter
         Me.txtFundzustand.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtFundzustand.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtFundzustand.Ticks = CType(0, Long)
-        Me.txtFundzustand.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.String
+        Me.txtFundzustand.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Entry
         Me.txtFundzustand.Value = ""
         Me.txtFundzustand.ValueMember = ""
         Me.txtFundzustand.VisibleColumns = CType(resources.GetObject("txtFundzustand.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -769,7 +769,7 @@ Partial Class ctlBirdBaseFilter
         Me.txtFundursache.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtFundursache.DataFilter = ""
         Me.txtFundursache.DataTable = Nothing
-        Me.txtFundursache.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Competition
+        Me.txtFundursache.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtFundursache.DisplayMember = ""
         Me.txtFundursache.ExcludeSearchColumns = CType(resources.GetObject("txtFundursache.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtFundursache.InfoText = ""
@@ -814,7 +814,7 @@ Partial Class ctlBirdBaseFilter
         Me.txtFundursache.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtFundursache.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtFundursache.Ticks = CType(0, Long)
-        Me.txtFundursache.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.String
+        Me.txtFundursache.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Entry
         Me.txtFundursache.Value = ""
         Me.txtFundursache.ValueMember = ""
         Me.txtFundursache.VisibleColumns = CType(resources.GetObject("txtFundursache.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -828,11 +828,11 @@ Partial Class ctlBirdBaseFilter
         Me.txtAdministrativeEinheit.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAdministrativeEinheit.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAdministrativeEinheit.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAdministrativeEinheit.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.OpenFile
+        Me.txtAdministrativeEinheit.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAdministrativeEinheit.ButtonTabStop = False
         Me.txtAdministrativeEinheit.ButtonToolTip = "Räumliche Einheit suchen..."
         Me.txtAdministrativeEinheit.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAdministrativeEinheit.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Warning
+        Me.txtAdministrativeEinheit.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
         Me.txtAdministrativeEinheit.ContextMenuInt = Nothing
         Me.txtAdministrativeEinheit.DisplayMember = ""
         Me.txtAdministrativeEinheit.DisplayText = ""
@@ -874,7 +874,7 @@ Partial Class ctlBirdBaseFilter
         Me.txtAdministrativeEinheit.TextColor = System.Drawing.Color.Black
         Me.txtAdministrativeEinheit.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAdministrativeEinheit.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAdministrativeEinheit.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtAdministrativeEinheit.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAdministrativeEinheit.Value = ""
         Me.txtAdministrativeEinheit.ValueMember = ""
         '
@@ -886,11 +886,11 @@ Partial Class ctlBirdBaseFilter
         Me.txtReferenzort.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtReferenzort.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtReferenzort.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtReferenzort.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.OpenFile
+        Me.txtReferenzort.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtReferenzort.ButtonTabStop = False
         Me.txtReferenzort.ButtonToolTip = "Ort suchen..."
         Me.txtReferenzort.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtReferenzort.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Warning
+        Me.txtReferenzort.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
         Me.txtReferenzort.ContextMenuInt = Nothing
         Me.txtReferenzort.DisplayMember = ""
         Me.txtReferenzort.DisplayText = ""
@@ -932,7 +932,7 @@ Partial Class ctlBirdBaseFilter
         Me.txtReferenzort.TextColor = System.Drawing.Color.Black
         Me.txtReferenzort.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtReferenzort.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtReferenzort.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtReferenzort.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtReferenzort.Value = ""
         Me.txtReferenzort.ValueMember = ""
         '
@@ -945,7 +945,7 @@ Partial Class ctlBirdBaseFilter
         Me.txtErrorCode.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtErrorCode.DataFilter = ""
         Me.txtErrorCode.DataTable = Nothing
-        Me.txtErrorCode.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Competition
+        Me.txtErrorCode.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtErrorCode.DisplayMember = ""
         Me.txtErrorCode.ExcludeSearchColumns = CType(resources.GetObject("txtErrorCode.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtErrorCode.InfoText = ""
@@ -990,7 +990,7 @@ Partial Class ctlBirdBaseFilter
         Me.txtErrorCode.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtErrorCode.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtErrorCode.Ticks = CType(0, Long)
-        Me.txtErrorCode.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.String
+        Me.txtErrorCode.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Entry
         Me.txtErrorCode.Value = ""
         Me.txtErrorCode.ValueMember = ""
         Me.txtErrorCode.VisibleColumns = CType(resources.GetObject("txtErrorCode.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1005,7 +1005,7 @@ Partial Class ctlBirdBaseFilter
         Me.txtFundTypDetail.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtFundTypDetail.DataFilter = ""
         Me.txtFundTypDetail.DataTable = Nothing
-        Me.txtFundTypDetail.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Competition
+        Me.txtFundTypDetail.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtFundTypDetail.DisplayMember = ""
         Me.txtFundTypDetail.ExcludeSearchColumns = CType(resources.GetObject("txtFundTypDetail.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtFundTypDetail.InfoText = ""
@@ -1050,7 +1050,7 @@ Partial Class ctlBirdBaseFilter
         Me.txtFundTypDetail.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtFundTypDetail.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtFundTypDetail.Ticks = CType(0, Long)
-        Me.txtFundTypDetail.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.String
+        Me.txtFundTypDetail.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Entry
         Me.txtFundTypDetail.Value = ""
         Me.txtFundTypDetail.ValueMember = ""
         Me.txtFundTypDetail.VisibleColumns = CType(resources.GetObject("txtFundTypDetail.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1064,11 +1064,11 @@ Partial Class ctlBirdBaseFilter
         Me.txtDatum.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtDatum.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtDatum.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtDatum.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.OpenFile
+        Me.txtDatum.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtDatum.ButtonTabStop = False
         Me.txtDatum.ButtonToolTip = ""
         Me.txtDatum.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtDatum.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Warning
+        Me.txtDatum.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
         Me.txtDatum.ContextMenuInt = Nothing
         Me.txtDatum.DisplayMember = ""
         Me.txtDatum.DisplayText = ""
@@ -1110,7 +1110,7 @@ Partial Class ctlBirdBaseFilter
         Me.txtDatum.TextColor = System.Drawing.Color.Black
         Me.txtDatum.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtDatum.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtDatum.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtDatum.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtDatum.Value = ""
         Me.txtDatum.ValueMember = ""
         '
@@ -1123,7 +1123,7 @@ Partial Class ctlBirdBaseFilter
         Me.txtArt.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtArt.DataFilter = ""
         Me.txtArt.DataTable = Nothing
-        Me.txtArt.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Competition
+        Me.txtArt.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtArt.DisplayMember = ""
         Me.txtArt.ExcludeSearchColumns = CType(resources.GetObject("txtArt.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtArt.InfoText = ""
@@ -1168,7 +1168,7 @@ Partial Class ctlBirdBaseFilter
         Me.txtArt.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtArt.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtArt.Ticks = CType(0, Long)
-        Me.txtArt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.String
+        Me.txtArt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Entry
         Me.txtArt.Value = ""
         Me.txtArt.ValueMember = ""
         Me.txtArt.VisibleColumns = CType(resources.GetObject("txtArt.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1183,7 +1183,7 @@ Partial Class ctlBirdBaseFilter
         Me.txtHerkunft.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtHerkunft.DataFilter = ""
         Me.txtHerkunft.DataTable = Nothing
-        Me.txtHerkunft.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Competition
+        Me.txtHerkunft.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtHerkunft.DisplayMember = ""
         Me.txtHerkunft.ExcludeSearchColumns = CType(resources.GetObject("txtHerkunft.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtHerkunft.InfoText = ""
@@ -1228,7 +1228,7 @@ Partial Class ctlBirdBaseFilter
         Me.txtHerkunft.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtHerkunft.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtHerkunft.Ticks = CType(0, Long)
-        Me.txtHerkunft.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.String
+        Me.txtHerkunft.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Entry
         Me.txtHerkunft.Value = ""
         Me.txtHerkunft.ValueMember = ""
         Me.txtHerkunft.VisibleColumns = CType(resources.GetObject("txtHerkunft.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1243,7 +1243,7 @@ Partial Class ctlBirdBaseFilter
         Me.txtBeringer.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtBeringer.DataFilter = ""
         Me.txtBeringer.DataTable = Nothing
-        Me.txtBeringer.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Competition
+        Me.txtBeringer.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtBeringer.DisplayMember = ""
         Me.txtBeringer.ExcludeSearchColumns = CType(resources.GetObject("txtBeringer.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtBeringer.InfoText = ""
@@ -1288,7 +1288,7 @@ Partial Class ctlBirdBaseFilter
         Me.txtBeringer.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBeringer.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtBeringer.Ticks = CType(0, Long)
-        Me.txtBeringer.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.String
+        Me.txtBeringer.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Entry
         Me.txtBeringer.Value = ""
         Me.txtBeringer.ValueMember = ""
         Me.txtBeringer.VisibleColumns = CType(resources.GetObject("txtBeringer.VisibleColumns"), System.Collections.Generic.List(Of String))

@@ -66,11 +66,11 @@ Partial Class frmCreateBeobachtung
         Me.txtRingnummer.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtRingnummer.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtRingnummer.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtRingnummer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Dots
+        Me.txtRingnummer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtRingnummer.ButtonTabStop = False
         Me.txtRingnummer.ButtonToolTip = ""
         Me.txtRingnummer.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
-        Me.txtRingnummer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.MarkInvalid
+        Me.txtRingnummer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtRingnummer.ContextMenuInt = Nothing
         Me.txtRingnummer.DisplayMember = ""
         Me.txtRingnummer.DisplayText = ""
@@ -107,7 +107,7 @@ Partial Class frmCreateBeobachtung
         Me.txtRingnummer.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtRingnummer.TextColor = System.Drawing.Color.Black
         Me.txtRingnummer.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtRingnummer.Type = NORNERIO.Standard.Controls.Eingabe.eType.PlainText
+        Me.txtRingnummer.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtRingnummer.Value = ""
         Me.txtRingnummer.ValueMember = ""
         '
@@ -156,7 +156,7 @@ Partial Class frmCreateBeobachtung
         Me.txtRingserie.TextActiveBackColor = System.Drawing.Color.White
         Me.txtRingserie.TextBackColor = System.Drawing.Color.White
         Me.txtRingserie.Ticks = CType(0, Long)
-        Me.txtRingserie.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.OnlyListItems
+        Me.txtRingserie.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtRingserie.Value = ""
         Me.txtRingserie.ValueMember = ""
         Me.txtRingserie.VisibleColumns = CType(resources.GetObject("txtRingserie.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -206,7 +206,7 @@ Partial Class frmCreateBeobachtung
         Me.txtZentrale.TextActiveBackColor = System.Drawing.Color.White
         Me.txtZentrale.TextBackColor = System.Drawing.Color.White
         Me.txtZentrale.Ticks = CType(0, Long)
-        Me.txtZentrale.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.OnlyListItems
+        Me.txtZentrale.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtZentrale.Value = ""
         Me.txtZentrale.ValueMember = ""
         Me.txtZentrale.VisibleColumns = CType(resources.GetObject("txtZentrale.VisibleColumns"), System.Collections.Generic.List(Of String))

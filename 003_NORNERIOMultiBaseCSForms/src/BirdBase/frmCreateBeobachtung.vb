@@ -207,7 +207,7 @@ Public Class frmCreateBeobachtung
         End If
 
         ' If the centre dataset is no longer cached, the list is filled again.
-        If Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.BirdBaseZentralen) Then _IsZentralenFilled = False
+        If Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Zentralen) Then _IsZentralenFilled = False
 
         ' A missing setting defaults to "0", meaning counting up is off.
         chkHochzaehlen.Checked = CBool(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "UseHochzaehlen", "0"))
@@ -237,7 +237,7 @@ Public Class frmCreateBeobachtung
 
             ' On these two DBMS the centre name is compared through UPPER on both sides. Doubling
             ' apostrophes keeps the name inside one SQL string literal.
-            If (_App.Database.DBMS = eDBMS.Access) OrElse (_App.Database.DBMS = eDBMS.SqlServerNative) Then
+            If (_App.Database.DBMS = eDBMS.eAccess) OrElse (_App.Database.DBMS = eDBMS.eSQLServer) Then
                 strRingserieL = _App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "Ringserie", "tblRingserien",
                     "UPPER(Zentrale) LIKE UPPER('" & Replace(_App.NetObjects.BirdBaseZentralen.ZentraleByGUID(GUID_Zentrale).Zentrale, "'", "''") & "') AND GUID_Ringserie=" & clsGlobalFunctions.FormatGUID(strLastRingserie, _App.Database.OLEDBConnection, ",", True), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True)
             Else
@@ -322,7 +322,7 @@ Public Class frmCreateBeobachtung
             End If
         End If
 
-        dt = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BirdBaseZentralen, True, 0, cID_Modul, strWhere, "")
+        dt = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Zentralen, True, 0, cID_Modul, strWhere, "")
 
         For Each drT As DataRow In dt.Rows
             strGUID_BeobachterL = clsGlobalFunctions.NZ(drT("GUID_Beobachter"), "").ToString
@@ -330,12 +330,12 @@ Public Class frmCreateBeobachtung
 
         lngDisplayColumns.Clear()
 
-        lngDisplayColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBaseZentralen))
+        lngDisplayColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Zentralen))
 
         With txtZentrale
-            .Type = FilterTextBox.eType.OnlyListItems
+            .Type = FilterTextBox.eType.DropDownList
             .OwnerForm = Me.ParentForm
-            .AddDataTable(dt, _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBaseZentralen), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBaseZentralen), lngDisplayColumns)
+            .AddDataTable(dt, _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Zentralen), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Zentralen), lngDisplayColumns)
             .IsShowAllIfOnlyOneLeft = True
 
             If .MustRefresh Then .Refresh()
@@ -390,7 +390,7 @@ Public Class frmCreateBeobachtung
             strSql.Append("FROM tblRingserien ")
             strSql.Append("WHERE Zentrale IN (" & strGUID_Zentrale.Trim & ") AND ID_AddIn=" & cID_Modul)
 
-            dt = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, strSql.ToString, _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, clsDatabase.eOrigin.In34uDB).Tables(0)
+            dt = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, strSql.ToString, _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True).Tables(0)
 
             dr = dt.NewRow
             dr("Ringserie") = "- keine Auswahl -"
@@ -404,13 +404,13 @@ Public Class frmCreateBeobachtung
                 ' added below need.
                 strSql.Append("WHERE 1=0")
 
-                dt = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, strSql.ToString, _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, clsDatabase.eOrigin.In34uDB).Tables(0)
+                dt = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, strSql.ToString, _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True).Tables(0)
             Else
                 strSql.Append("SELECT Ringserie AS Ringserie, GUID_Ringserie AS GUID_Ringserie ")
                 strSql.Append("FROM tblRingserien ")
                 strSql.Append("WHERE Zentrale IN (" & strGUID_Zentrale.Trim & ") AND ID_AddIn=" & cID_Modul)
 
-                dt = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, strSql.ToString, _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, clsDatabase.eOrigin.In34uDB).Tables(0)
+                dt = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, strSql.ToString, _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True).Tables(0)
             End If
 
             ' Each row is inserted at index 0, so the final order is K.A. (if enabled), R.U., "-
@@ -442,7 +442,7 @@ Public Class frmCreateBeobachtung
         lngVisibleColumns.Add("Ringserie")
 
         With txtRingserie
-            .Type = FilterTextBox.eType.OnlyListItems
+            .Type = FilterTextBox.eType.DropDownList
             .IsReadOnly = False
             .OwnerForm = Me.ParentForm
             .AddDataTable(dt, "Ringserie", "GUID_Ringserie", lngVisibleColumns)

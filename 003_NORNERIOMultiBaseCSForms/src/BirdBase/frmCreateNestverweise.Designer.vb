@@ -97,7 +97,7 @@ Partial Class frmCreateNestverweise
         Me.txtRingserie.TabIndex = 2
         Me.txtRingserie.TextActiveBackColor = System.Drawing.Color.White
         Me.txtRingserie.TextBackColor = System.Drawing.Color.White
-        Me.txtRingserie.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Strict
+        Me.txtRingserie.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtRingserie.Value = ""
         Me.txtRingserie.VisibleColumns = CType(resources.GetObject("txtRingserie.VisibleColumns"), System.Collections.Generic.List(Of String))
         '
@@ -138,7 +138,7 @@ Partial Class frmCreateNestverweise
         Me.txtZentrale.TabIndex = 1
         Me.txtZentrale.TextActiveBackColor = System.Drawing.Color.White
         Me.txtZentrale.TextBackColor = System.Drawing.Color.White
-        Me.txtZentrale.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Strict
+        Me.txtZentrale.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtZentrale.Value = ""
         Me.txtZentrale.VisibleColumns = CType(resources.GetObject("txtZentrale.VisibleColumns"), System.Collections.Generic.List(Of String))
         '
@@ -150,11 +150,11 @@ Partial Class frmCreateNestverweise
         Me.txtRingnummerStart.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtRingnummerStart.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtRingnummerStart.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtRingnummerStart.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.A
+        Me.txtRingnummerStart.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtRingnummerStart.ButtonTabStop = False
         Me.txtRingnummerStart.ButtonToolTip = ""
         Me.txtRingnummerStart.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
-        Me.txtRingnummerStart.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Human
+        Me.txtRingnummerStart.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
         Me.txtRingnummerStart.ContextMenuInt = Nothing
         Me.txtRingnummerStart.DisplayMember = ""
         Me.txtRingnummerStart.DisplayText = ""
@@ -188,7 +188,7 @@ Partial Class frmCreateNestverweise
         Me.txtRingnummerStart.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtRingnummerStart.TextColor = System.Drawing.Color.Black
         Me.txtRingnummerStart.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtRingnummerStart.Type = NORNERIO.Standard.Controls.Eingabe.eType.unknown
+        Me.txtRingnummerStart.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtRingnummerStart.Value = ""
         Me.txtRingnummerStart.ValueMember = ""
         '
@@ -200,11 +200,11 @@ Partial Class frmCreateNestverweise
         Me.txtRingnummerEnde.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtRingnummerEnde.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtRingnummerEnde.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtRingnummerEnde.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.A
+        Me.txtRingnummerEnde.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtRingnummerEnde.ButtonTabStop = False
         Me.txtRingnummerEnde.ButtonToolTip = ""
         Me.txtRingnummerEnde.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
-        Me.txtRingnummerEnde.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Human
+        Me.txtRingnummerEnde.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
         Me.txtRingnummerEnde.ContextMenuInt = Nothing
         Me.txtRingnummerEnde.DisplayMember = ""
         Me.txtRingnummerEnde.DisplayText = ""
@@ -238,7 +238,7 @@ Partial Class frmCreateNestverweise
         Me.txtRingnummerEnde.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtRingnummerEnde.TextColor = System.Drawing.Color.Black
         Me.txtRingnummerEnde.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtRingnummerEnde.Type = NORNERIO.Standard.Controls.Eingabe.eType.unknown
+        Me.txtRingnummerEnde.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtRingnummerEnde.Value = ""
         Me.txtRingnummerEnde.ValueMember = ""
         '

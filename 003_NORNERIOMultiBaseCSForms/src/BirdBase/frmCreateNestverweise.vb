@@ -158,7 +158,7 @@ Public Class frmCreateNestverweise
   Private Sub frmCreateBeobachtung_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
     ' If the combo dataset is no longer cached, the lists are rebuilt on this showing, even if the
     ' form was set up before.
-    If Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Ringserien_CreateReport_BirdBase) Then _IsFormInit = False
+    If Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Ringserie) Then _IsFormInit = False
     If _IsFormInit = True Then Exit Sub
 
     FillZentralen()
@@ -176,7 +176,7 @@ Public Class frmCreateNestverweise
     Else
       iCriteria = "((Flag_HomeZentrale IS NULL OR Flag_HomeZentrale=0) AND Flag_Aktuell=1)"
     End If
-    Dim iDatatable As DataTable = _App.NetObjects.ComboBoxDatasets.StdDataTable(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Ringserien_CreateReport_BirdBase, True, 0, cID_Modul, iCriteria, "")
+    Dim iDatatable As DataTable = _App.NetObjects.ComboBoxDatasets.StdDataTable(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Ringserie, True, 0, cID_Modul, iCriteria, "")
     Dim DefaultGUID As String = ""
     For Each iDataRow As DataRow In iDatatable.Rows
       DefaultGUID = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(iDataRow.Item("GUID_Beobachter"), "").ToString
@@ -184,12 +184,12 @@ Public Class frmCreateNestverweise
 
 
     iList.Clear()
-    iList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Ringserien_CreateReport_BirdBase))
+    iList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Ringserie))
 
     With txtZentrale
-      .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Strict
+      .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
       .OwnerForm = Me.ParentForm
-      .AddDataTable(iDatatable, _App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Ringserien_CreateReport_BirdBase), _App.NetObjects.ComboBoxDatasets.ValueMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Ringserien_CreateReport_BirdBase), iList)
+      .AddDataTable(iDatatable, _App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Ringserie), _App.NetObjects.ComboBoxDatasets.ValueMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.Ringserie), iList)
       .IsShowAllIfOnlyOneLeft = True
       If .MustRefresh Then
         .Refresh()
@@ -307,7 +307,7 @@ Public Class frmCreateNestverweise
     iList.Add("Ringserie")
 
     With txtRingserie
-      .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Strict
+      .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
       .IsReadOnly = False
       .OwnerForm = Me.ParentForm
       .AddDataTable(iDatatable, "Ringserie", "GUID_Ringserie", iList)

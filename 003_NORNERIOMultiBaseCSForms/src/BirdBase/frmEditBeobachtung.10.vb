@@ -42,7 +42,7 @@ Partial Public Class frmEditBeobachtung
             ' normal cursor before the modal dialog blocks the message loop.
             Me.UseWaitCursor = False
             Me.Cursor = Cursors.Default
-            Application.DoEvents()
+            System.Windows.Forms.Application.DoEvents()
             ShowTaskDialog(_App.Version.AppTitle, sMain, sText.ToString,
                   CB, Microsoft.Samples.TaskDialogIcon.Warning, 250, sFoot, True)
             Return False
@@ -65,7 +65,7 @@ Partial Public Class frmEditBeobachtung
              "Der Datensatz wird jedoch ggf. als korrekturpflichtig markiert."
                 Me.UseWaitCursor = False
                 Me.Cursor = Cursors.Default
-                Application.DoEvents()
+                System.Windows.Forms.Application.DoEvents()
                 Dim res As Integer = ShowTaskDialog(_App.Version.AppTitle, sMain, sText.ToString,
                      CB, Microsoft.Samples.TaskDialogIcon.Warning, 250, sFoot, True)
                 If res = DialogResult.Yes Then
@@ -134,7 +134,7 @@ Partial Public Class frmEditBeobachtung
             NORNERIO.Standard.Components.clsGlobalFunctions.GUID_Equal(Guid.Empty.ToString, txtBeringer.Value.Trim) Then
 
             Select Case _Beobachtung.ID_FundTyp
-                Case clsEnums.eFundTyp.Beringungsdaten
+                Case clsEnums.eFundTyp.Beringung
                     Ret.Add("Bitte geben Sie einen Beringer an.")
                 Case Else
                     Ret.Add("Bitte geben Sie einen Finder an.")
@@ -153,7 +153,7 @@ Partial Public Class frmEditBeobachtung
 
         If mbCheck = False Then
             Select Case _Beobachtung.ID_FundTyp
-                Case clsEnums.eFundTyp.Beringungsdaten
+                Case clsEnums.eFundTyp.Beringung
                     Ret.Add("Bitte geben Sie ein gültiges Beringungsdatum an.")
                 Case Else
                     Ret.Add("Bitte geben Sie ein gültiges Funddatum an.")
@@ -169,7 +169,7 @@ Partial Public Class frmEditBeobachtung
         If txtOrt.Value.Trim = "- keine Auswahl -" Or
             NORNERIO.Standard.Components.clsGlobalFunctions.GUID_Empty(txtOrt.Value.Trim) = True Then
             Select Case _Beobachtung.ID_FundTyp
-                Case clsEnums.eFundTyp.Beringungsdaten
+                Case clsEnums.eFundTyp.Beringung
                     Ret.Add("Bitte geben Sie einen Beringungsort an.")
                 Case Else
                     Ret.Add("Bitte geben Sie einen Fundort an.")
@@ -180,7 +180,7 @@ Partial Public Class frmEditBeobachtung
             End If
         End If
 
-        If Beobachtung.ID_FundTyp = clsEnums.eFundTyp.Beringungsdaten Then
+        If Beobachtung.ID_FundTyp = clsEnums.eFundTyp.Beringung Then
             ' "0" and blank both mean no selection in these lookup fields.
             If txtArt.Value.Trim = "0" Or txtArt.Value.Trim = "" Then
                 Ret.Add("Bitte geben Sie eine Vogelart an.")
@@ -199,7 +199,7 @@ Partial Public Class frmEditBeobachtung
         End If
 
         ' Find records require a find state and a find cause instead of species and age.
-        If Not Beobachtung.ID_FundTyp = clsEnums.eFundTyp.Beringungsdaten Then
+        If Not Beobachtung.ID_FundTyp = clsEnums.eFundTyp.Beringung Then
             If txtFundzustandW.Value.Trim = "0" Or txtFundzustandW.Value.Trim = "" Then
                 Ret.Add("Bitte geben Sie einen Fundzustand an.")
                 If Not mbFirst Then
@@ -292,7 +292,7 @@ Partial Public Class frmEditBeobachtung
             Select Case .ID_FundTyp
 
                 ''Bei Beringungen
-                Case clsEnums.eFundTyp.Beringungsdaten
+                Case clsEnums.eFundTyp.Beringung
                     If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(txtBStatus1B.Value) = True Then .ID_BStatus_1 = txtBStatus1B.Value
                     If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(txtBrutstatusB.Value) = True Then .ID_BStatus_2 = txtBrutstatusB.Value
                     If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(txtBStatus3B.Value) = True Then .ID_BStatus_3 = txtBStatus3B.Value
@@ -381,7 +381,7 @@ Partial Public Class frmEditBeobachtung
                             ' containing an apostrophe still form valid SQL. When no row matches,
                             ' NZ yields "".
                             Select Case _App.Database.DBMS
-                                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access, NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLServer
+                                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                                     .Init_GUID_Ringserie = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Ringserie", "tblRingserien", "UPPER(Zentrale)=UPPER('" & Replace(_Beobachtung.Zentrale, "'", "''") & "') AND UPPER(Ringserie)=UPPER('" & Replace(_Beobachtung.Ringserie, "'", "''") & "')", 0, Nothing, True), "").ToString
                                 Case Else
                                     .Init_GUID_Ringserie = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Ringserie", "tblRingserien", "Zentrale='" & Replace(_Beobachtung.Zentrale, "'", "''") & "' AND Ringserie='" & Replace(_Beobachtung.Ringserie, "'", "''") & "'", 0, Nothing, True), "").ToString
@@ -396,7 +396,7 @@ Partial Public Class frmEditBeobachtung
                         If _App.Optionen.BirdBaseSettings.IsUseKARingserieForNotHomeZentralen = False Then
 
                             Select Case _App.Database.DBMS
-                                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Access, NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLServer
+                                Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eAccess, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
                                     .Init_GUID_Ringserie = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Ringserie", "tblRingserien", "UPPER(Zentrale)=UPPER('" & Replace(_Beobachtung.Zentrale, "'", "''") & "') AND UPPER(Ringserie)=UPPER('" & Replace(_Beobachtung.Ringserie, "'", "''") & "')", 0, Nothing, True), "").ToString
                                 Case Else
                                     .Init_GUID_Ringserie = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Ringserie", "tblRingserien", "Zentrale='" & Replace(_Beobachtung.Zentrale, "'", "''") & "' AND Ringserie='" & Replace(_Beobachtung.Ringserie, "'", "''") & "'", 0, Nothing, True), "").ToString
@@ -450,9 +450,9 @@ Partial Public Class frmEditBeobachtung
         End If
 
         If IsBeringung = True Then
-            mNewBeob.ID_FundTyp = clsEnums.eFundTyp.Beringungsdaten
+            mNewBeob.ID_FundTyp = clsEnums.eFundTyp.Beringung
         Else
-            mNewBeob.ID_FundTyp = clsEnums.eFundTyp.Funddaten
+            mNewBeob.ID_FundTyp = clsEnums.eFundTyp.Wiederfund
         End If
 
         ' For the same ring, finder, place, find state, find cause and special marks are carried

@@ -26,7 +26,7 @@ Partial Public Class frmEditBeobachtung
         ' DoEvents lets the wait cursor appear before the checks and the save start.
         Me.UseWaitCursor = True
         Me.Cursor = Cursors.WaitCursor
-        Application.DoEvents()
+        System.Windows.Forms.Application.DoEvents()
 
         ClosePopup()
 
@@ -37,7 +37,7 @@ Partial Public Class frmEditBeobachtung
         If arrErrors.Count > 0 Then
             Me.UseWaitCursor = False
             Me.Cursor = Cursors.Default
-            Application.DoEvents()
+            System.Windows.Forms.Application.DoEvents()
 
             strErrors = clsGlobalFunctions.StringListToString(arrErrors, "", "", True, "", vbCrLf)
 
@@ -59,7 +59,7 @@ Partial Public Class frmEditBeobachtung
         If WriteDataToBeobachtung() = False Then
             Me.UseWaitCursor = False
             Me.Cursor = Cursors.Default
-            Application.DoEvents()
+            System.Windows.Forms.Application.DoEvents()
 
             MessageBox.Show("Die Daten konnten nicht gespeichert werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
@@ -85,7 +85,7 @@ Partial Public Class frmEditBeobachtung
         If StoreData() = False Then
             Me.UseWaitCursor = False
             Me.Cursor = Cursors.Default
-            Application.DoEvents()
+            System.Windows.Forms.Application.DoEvents()
 
             MessageBox.Show("Die Daten konnten nicht gespeichert werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
@@ -94,7 +94,7 @@ Partial Public Class frmEditBeobachtung
 
         Me.UseWaitCursor = False
         Me.Cursor = Cursors.Default
-        Application.DoEvents()
+        System.Windows.Forms.Application.DoEvents()
 
         Return True
     End Function
@@ -134,7 +134,7 @@ Partial Public Class frmEditBeobachtung
             strKuerzel = strCodes.Substring(0, 1)
 
             Select Case _App.Database.DBMS
-                Case eDBMS.MSAccess, eDBMS.SQLServer
+                Case eDBMS.eAccess, eDBMS.eSQLServer
                     ' Single quotes are doubled to keep the code inside the SQL literal. UPPER on
                     ' both sides makes the match case-insensitive here. lng_ID stays 0 when no
                     ' visible entry matches.
@@ -154,7 +154,7 @@ Partial Public Class frmEditBeobachtung
             strKuerzel = strCodes.Substring(1, 1)
 
             Select Case _App.Database.DBMS
-                Case eDBMS.MSAccess, eDBMS.SQLServer
+                Case eDBMS.eAccess, eDBMS.eSQLServer
                     lng_ID = clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "ID_UF=85 AND Flag_Visible=1 AND UPPER(BirdBase) LIKE UPPER('" & strKuerzel.Replace("'", "''") & "')", 0, Nothing, True), 0)
 
                 Case Else
@@ -170,7 +170,7 @@ Partial Public Class frmEditBeobachtung
             strKuerzel = strCodes.Substring(2, 1)
 
             Select Case _App.Database.DBMS
-                Case eDBMS.MSAccess, eDBMS.SQLServer
+                Case eDBMS.eAccess, eDBMS.eSQLServer
                     lng_ID = clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "ID_UF=73 AND Flag_Visible=1 AND UPPER(BirdBase) LIKE UPPER('" & strKuerzel.Replace("'", "''") & "')", 0, Nothing, True), 0)
 
                 Case Else
@@ -196,7 +196,7 @@ Partial Public Class frmEditBeobachtung
 
         If strKuerzel.Trim <> "" Then
             Select Case _App.Database.DBMS
-                Case eDBMS.MSAccess, eDBMS.SQLServer
+                Case eDBMS.eAccess, eDBMS.eSQLServer
                     lng_ID = clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "ID_URef", "tblUserRefList", "ID_UF=72 AND Flag_Visible=1 AND UPPER(BirdBase) LIKE UPPER('" & strKuerzel.Replace("'", "''") & "')", 0, Nothing, True), 0)
 
                 Case Else
@@ -318,7 +318,7 @@ Partial Public Class frmEditBeobachtung
         ' Records already present or in the trash can be replaced after a prompt, and deleted ones
         ' are refused. Any other status goes straight on to the import.
         Select Case _App.NetObjects.Functions.GetStatus_Daten(strGUID_Meldung, _App)
-            Case eDataStatus.DataExists ' Daten in der Datenbank vorhanden
+            Case eDataStatus.InTable ' Daten in der Datenbank vorhanden
                 If MessageBox.Show("Diese Meldung ist bereits in der Datenbank vorhanden." & vbCrLf & vbCrLf & "Möchten Sie den bestehenden Datensatz ersetzen?", _App.Version.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
                     ' The existing record is deleted before the server is asked below, so if the
                     ' download then finds nothing, the old record stays deleted.
@@ -332,7 +332,7 @@ Partial Public Class frmEditBeobachtung
                     Exit Sub
                 End If
 
-            Case eDataStatus.DataChangeExists
+            Case eDataStatus.InTrash
                 If MessageBox.Show("Diese Meldung ist bereits in der Datenbank (Papierkorb) vorhanden." & vbCrLf & vbCrLf & "Möchten Sie den bestehenden Datensatz ersetzen?", _App.Version.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
                     With New BaseClasses.clsBeobachtung(_App, strGUID_Meldung)
                         If .Delete(False) = False Then
@@ -344,7 +344,7 @@ Partial Public Class frmEditBeobachtung
                     Exit Sub
                 End If
 
-            Case eDataStatus.DataDeleteExists
+            Case eDataStatus.Deleted
                 MessageBox.Show("Diese Meldung wurde bereits gelöscht.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
 
@@ -456,7 +456,7 @@ Partial Public Class frmEditBeobachtung
         ' Coordinates are applied only if at least one is non-zero, so 0/0 counts as no position
         ' and the current one is kept.
         If dblXWGS84 <> 0.0# Or dblYWGS84 <> 0.0# Then
-            Call SetKoordsInt(dblXWGS84, dblYWGS84, eToleranz.Auf_50m_genau)
+            Call SetKoordsInt(dblXWGS84, dblYWGS84, eToleranz.genau_bis_100_m)
         End If
 
         ' These tie the record to the imported report and its source database.

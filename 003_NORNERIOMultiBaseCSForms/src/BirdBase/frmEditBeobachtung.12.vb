@@ -100,7 +100,7 @@ Partial Public Class frmEditBeobachtung
             End If
 
             errStep = "30"
-            .SelectPage(1)
+            ' set aside (frmKoordinaten has no SelectPage in this version): .SelectPage(1)
 
             errStep = "40"
             If .ShowDialog = DialogResult.OK Then
@@ -112,9 +112,9 @@ Partial Public Class frmEditBeobachtung
                         _App.NetObjects.GISFunctions.Dezimalgrad2Grad_ex(.xWGS84, 0, 0, Grad_X, 0D)
                         _App.NetObjects.GISFunctions.Dezimalgrad2Grad_ex(.yWGS84, 0, 0, Grad_Y, 0D)
                         If Grad_X <> 0 Or Grad_Y <> 0 Then
-                            SetKoordsInt(.xWGS84, .yWGS84, BaseClasses.clsEnums.eToleranz.Point)
+                            SetKoordsInt(.xWGS84, .yWGS84, BaseClasses.clsEnums.eToleranz.genau_bis_100_m)
                         Else
-                            SetKoordsInt(.xWGS84, .yWGS84, BaseClasses.clsEnums.eToleranz.Ort)
+                            SetKoordsInt(.xWGS84, .yWGS84, BaseClasses.clsEnums.eToleranz.genau_500_bis_1000_m)
                         End If
                     Case MultiBaseCS.UserControls.frmKoordinaten.Result_frmAssiKoordinaten.Koord_Raster
                         ' The tolerance follows the length of the raster string, and a lone "0"
@@ -123,13 +123,13 @@ Partial Public Class frmEditBeobachtung
                         GradGen = .Raster.Length
                         If GradGen = 1 And .Raster.Trim = "0" Then GradGen = 0
                         Select Case GradGen
-                            Case 0 : Toleranz = BaseClasses.clsEnums.eToleranz.Quadrant
-                            Case 1 : Toleranz = BaseClasses.clsEnums.eToleranz.Grad
-                            Case 2 : Toleranz = BaseClasses.clsEnums.eToleranz.Min_50
-                            Case 3 : Toleranz = BaseClasses.clsEnums.eToleranz.Ort
-                            Case 4 : Toleranz = BaseClasses.clsEnums.eToleranz.Min_10
-                            Case 5 : Toleranz = BaseClasses.clsEnums.eToleranz.Min_5
-                            Case Else : Toleranz = BaseClasses.clsEnums.eToleranz.Point
+                            Case 0 : Toleranz = BaseClasses.clsEnums.eToleranz.ungenau
+                            Case 1 : Toleranz = BaseClasses.clsEnums.eToleranz.ungenau
+                            Case 2 : Toleranz = BaseClasses.clsEnums.eToleranz.Raster_MTB
+                            Case 3 : Toleranz = BaseClasses.clsEnums.eToleranz.genau_500_bis_1000_m
+                            Case 4 : Toleranz = BaseClasses.clsEnums.eToleranz.Raster_Quadrant
+                            Case 5 : Toleranz = BaseClasses.clsEnums.eToleranz.Raster_4tel_Quadrant
+                            Case Else : Toleranz = BaseClasses.clsEnums.eToleranz.genau_bis_100_m
                         End Select
                         SetKoordsInt(.xWGS84, .yWGS84, Toleranz)
                 End Select
@@ -151,11 +151,11 @@ Partial Public Class frmEditBeobachtung
 
         With Map
             .AllowEdit = CanEditKoordinaten
-            .MapControlModus = UserControls.clsMap.eMapControlModus.Normal
-            .ClearGeometries(UserControls.clsMap.eGeometrieTypes.GrenzeA)
-            .ClearGeometries(UserControls.clsMap.eGeometrieTypes.Vector)
-            .ClearGeometries(UserControls.clsMap.eGeometrieTypes.Fallsuchradius)
-            .ClearGeometries(UserControls.clsMap.eGeometrieTypes.punkt)
+            .MapControlModus = UserControls.clsMap.eMapControlModus.Fundpunktanzeige
+            .ClearGeometries(UserControls.clsMap.eGeometrieTypes.Polygons)
+            .ClearGeometries(UserControls.clsMap.eGeometrieTypes.Lines)
+            .ClearGeometries(UserControls.clsMap.eGeometrieTypes.UserGeometries)
+            .ClearGeometries(UserControls.clsMap.eGeometrieTypes.Points)
             If Valid_Point IsNot Nothing Then
                 .SetFundpunkt(Valid_Point.X, Valid_Point.Y, 4326)
             End If
@@ -186,7 +186,7 @@ Partial Public Class frmEditBeobachtung
                         ' A result of exactly 0/0 is never stored, whether it came from a failed
                         ' projection or was a real pick.
                         If Map_X <> 0 Or Map_Y <> 0 Then
-                            SetKoordsInt(Map_X, Map_Y, BaseClasses.clsEnums.eToleranz.Point)
+                            SetKoordsInt(Map_X, Map_Y, BaseClasses.clsEnums.eToleranz.genau_bis_100_m)
                         End If
                     End If
                 End If
@@ -219,13 +219,13 @@ Partial Public Class frmEditBeobachtung
         _NewVector_Grad = Vector_Grad
         _NewVector_Meter = Vector_Meter
 
-        Dim Toleranz As Integer = BaseClasses.clsEnums.eToleranz.Point
+        Dim Toleranz As Integer = BaseClasses.clsEnums.eToleranz.genau_bis_100_m
         If Valid_Ort IsNot Nothing Then
             ' This uses the same whole-degree test as the raster assistant, applied to the
             ' reference site. Both parts zero selects Ort tolerance.
             _App.NetObjects.GISFunctions.Dezimalgrad2Grad_ex(Valid_Ort.xWGS84, 0, 0, AngleGrad_X, 0D)
             _App.NetObjects.GISFunctions.Dezimalgrad2Grad_ex(Valid_Ort.yWGS84, 0, 0, AngleGrad_Y, 0D)
-            If AngleGrad_X = 0 And AngleGrad_Y = 0 Then Toleranz = BaseClasses.clsEnums.eToleranz.Ort
+            If AngleGrad_X = 0 And AngleGrad_Y = 0 Then Toleranz = BaseClasses.clsEnums.eToleranz.genau_500_bis_1000_m
         End If
 
         CheckCombo(txtToleranz, Toleranz)
@@ -245,7 +245,7 @@ Partial Public Class frmEditBeobachtung
 
         ' Only tolerances ranked above Fundpunkt are pushed into the combo. Lower values leave the
         ' current tolerance selection untouched.
-        If NewToleranz > BaseClasses.clsEnums.eToleranz.Fundpunkt Then
+        If NewToleranz > BaseClasses.clsEnums.eToleranz.unbekannt Then
             CheckCombo(txtToleranz, CInt(NewToleranz))
         End If
 
@@ -409,7 +409,7 @@ Partial Public Class frmEditBeobachtung
 
         Select Case Beobachtung.ID_Verweistyp
             ' A breeding link allows at most one partner and offers no parents or siblings.
-            Case BaseClasses.clsEnums.eVerweisTyp.Brut
+            Case BaseClasses.clsEnums.eVerweisTyp.Altvogel
                 hasPartner = Beobachtung.HasPartner
                 _ContextMenu_AddNestverweis.Items(cMenu_AddNestverweis_Partner_Home.ToString()).Enabled = Not hasPartner
                 _ContextMenu_AddNestverweis.Items(cMenu_AddNestverweis_Partner_NotHome.ToString()).Enabled = Not hasPartner
@@ -418,7 +418,7 @@ Partial Public Class frmEditBeobachtung
                 _ContextMenu_AddNestverweis.Items(cMenu_AddNestverweis_Geschwister_Home.ToString()).Enabled = False
                 _ContextMenu_AddNestverweis.Items(cMenu_AddNestverweis_Geschwister_NotHome.ToString()).Enabled = False
             ' A birth link offers neither young nor a partner.
-            Case BaseClasses.clsEnums.eVerweisTyp.Geburt
+            Case BaseClasses.clsEnums.eVerweisTyp.Jungvogel
                 _ContextMenu_AddNestverweis.Items(cMenu_AddNestverweis_Kinder_Home.ToString()).Enabled = False
                 _ContextMenu_AddNestverweis.Items(cMenu_AddNestverweis_Kinder_NotHome.ToString()).Enabled = False
                 _ContextMenu_AddNestverweis.Items(cMenu_AddNestverweis_Partner_Home.ToString()).Enabled = False
@@ -437,14 +437,14 @@ Partial Public Class frmEditBeobachtung
         _ContextMenu_SelectNestverweis.Items(cMenu_SelectNestverweis_Partner.ToString()).Enabled = True
 
         Select Case Beobachtung.ID_Verweistyp
-            Case BaseClasses.clsEnums.eVerweisTyp.Brut
+            Case BaseClasses.clsEnums.eVerweisTyp.Altvogel
                 hasPartner = Beobachtung.HasPartner
                 ' These rules mirror the add menu: one partner for a breeding link, no parents or
                 ' siblings.
                 _ContextMenu_SelectNestverweis.Items(cMenu_SelectNestverweis_Partner.ToString()).Enabled = Not hasPartner
                 _ContextMenu_SelectNestverweis.Items(cMenu_SelectNestverweis_Eltern.ToString()).Enabled = False
                 _ContextMenu_SelectNestverweis.Items(cMenu_SelectNestverweis_Geschwister.ToString()).Enabled = False
-            Case BaseClasses.clsEnums.eVerweisTyp.Geburt
+            Case BaseClasses.clsEnums.eVerweisTyp.Jungvogel
                 _ContextMenu_SelectNestverweis.Items(cMenu_SelectNestverweis_Kinder.ToString()).Enabled = False
                 _ContextMenu_SelectNestverweis.Items(cMenu_SelectNestverweis_Partner.ToString()).Enabled = False
         End Select

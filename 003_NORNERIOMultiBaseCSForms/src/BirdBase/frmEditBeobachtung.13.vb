@@ -117,27 +117,27 @@ Partial Public Class frmEditBeobachtung
                     End If
 
                     If sender Is txtTeilfederlaenge Then
-                        s = Beringung.TeilfederlaengeText(eSprache.de)
+                        s = Beringung.TeilfederlaengeText(eSprache.German)
                         isUseSpalteBreite = False
                     End If
 
                     If sender Is txtFluegellaenge Then
-                        s = Beringung.FluegellaengeText(eSprache.de)
+                        s = Beringung.FluegellaengeText(eSprache.German)
                         isUseSpalteBreite = False
                     End If
 
                     If sender Is txtGewicht Then
-                        s = Beringung.GewichtText(eSprache.de)
+                        s = Beringung.GewichtText(eSprache.German)
                         isUseSpalteBreite = False
                     End If
 
                     If sender Is txtFett Then
-                        s = Beringung.FettText(eSprache.de)
+                        s = Beringung.FettText(eSprache.German)
                         isUseSpalteBreite = False
                     End If
 
                     If sender Is txtMuskel Then
-                        s = Beringung.MuskelText(eSprache.de)
+                        s = Beringung.MuskelText(eSprache.German)
                         isUseSpalteBreite = False
                     End If
 
@@ -147,11 +147,11 @@ Partial Public Class frmEditBeobachtung
                     End If
 
                     If sender Is txtSonderkennzeichenArt Then
-                        s = Beringung.SonderkennzeichenArt(eSprache.de)
+                        s = Beringung.SonderkennzeichenArt(eSprache.German)
                     End If
 
                     If sender Is txtSonderkennzeichenInhalt Then
-                        s = Beringung.SonderkennzeichenInhalt(eSprache.de)
+                        s = Beringung.SonderkennzeichenInhalt(eSprache.German)
                     End If
 
                     If sender Is txtBemerkung Then
@@ -270,7 +270,7 @@ Partial Public Class frmEditBeobachtung
                     End If
 
                     sb.Append("Beringer: ")
-                    sb.Append(_App.NetObjects.MemoryData.GetValue(eMemoryDataType.BeobachterName, txtBeringer.Value, eSprache.de))
+                    sb.Append(_App.NetObjects.MemoryData.GetValue(eMemoryDataType.Beobachter, txtBeringer.Value, eSprache.German))
 
                     ' Each DLookup is a separate query on the open connection and transaction. NZ
                     ' turns a missing or null value into "", so the part is left out.
@@ -293,7 +293,7 @@ Partial Public Class frmEditBeobachtung
                     End If
 
                     sb.Append("Finder: ")
-                    sb.Append(_App.NetObjects.MemoryData.GetValue(eMemoryDataType.BeobachterName, txtBeringer.Value, eSprache.de))
+                    sb.Append(_App.NetObjects.MemoryData.GetValue(eMemoryDataType.Beobachter, txtBeringer.Value, eSprache.German))
 
                     s = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "eMail", "tblBeobachter", "GUID_Beobachter=" & NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(txtBeringer.Value, _App.Database.OLEDBConnection, ",", True), _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "")
 

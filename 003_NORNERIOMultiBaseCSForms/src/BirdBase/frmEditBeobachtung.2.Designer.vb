@@ -21,7 +21,7 @@ Partial Class frmEditBeobachtung
         Me.txtVerifikationRingnummer.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtVerifikationRingnummer.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtVerifikationRingnummer.Ticks = CType(0, Long)
-        Me.txtVerifikationRingnummer.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Text
+        Me.txtVerifikationRingnummer.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Entry
         Me.txtVerifikationRingnummer.Value = ""
         Me.txtVerifikationRingnummer.ValueMember = ""
         Me.txtVerifikationRingnummer.VisibleColumns = CType(resources.GetObject("txtVerifikationRingnummer.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -37,12 +37,12 @@ Partial Class frmEditBeobachtung
         Me.txtDatum.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtDatum.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtDatum.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtDatum.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtDatum.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtDatum.ButtonImageUser = Nothing
         Me.txtDatum.ButtonTabStop = False
         Me.txtDatum.ButtonToolTip = "Datum auswählen..."
         Me.txtDatum.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtDatum.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckAll
+        Me.txtDatum.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtDatum.ContextMenuInt = Nothing
         Me.txtDatum.DisplayMember = ""
         Me.txtDatum.DisplayText = ""
@@ -105,7 +105,7 @@ Partial Class frmEditBeobachtung
         Me.txtHerkunft.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtHerkunft.DataFilter = ""
         Me.txtHerkunft.DataTable = Nothing
-        Me.txtHerkunft.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.ValueOnly
+        Me.txtHerkunft.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtHerkunft.DisplayMember = ""
         Me.txtHerkunft.ExcludeSearchColumns = CType(resources.GetObject("txtHerkunft.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtHerkunft.InfoText = ""
@@ -152,7 +152,7 @@ Partial Class frmEditBeobachtung
         Me.txtHerkunft.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtHerkunft.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtHerkunft.Ticks = CType(0, Long)
-        Me.txtHerkunft.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Text
+        Me.txtHerkunft.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Entry
         Me.txtHerkunft.Value = ""
         Me.txtHerkunft.ValueMember = ""
         Me.txtHerkunft.VisibleColumns = CType(resources.GetObject("txtHerkunft.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -168,12 +168,12 @@ Partial Class frmEditBeobachtung
         Me.txtRingnummer.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtRingnummer.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtRingnummer.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtRingnummer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtRingnummer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtRingnummer.ButtonImageUser = Nothing
         Me.txtRingnummer.ButtonTabStop = False
         Me.txtRingnummer.ButtonToolTip = "Ringnummer prüfen"
         Me.txtRingnummer.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtRingnummer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckAll
+        Me.txtRingnummer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtRingnummer.ContextMenuInt = Nothing
         Me.txtRingnummer.DisplayMember = ""
         Me.txtRingnummer.DisplayText = ""
@@ -222,7 +222,7 @@ Partial Class frmEditBeobachtung
         Me.txtRingnummer.TextColor = System.Drawing.Color.Black
         Me.txtRingnummer.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtRingnummer.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtRingnummer.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtRingnummer.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtRingnummer.Value = ""
         Me.txtRingnummer.ValueMember = ""
         '
@@ -237,7 +237,7 @@ Partial Class frmEditBeobachtung
         Me.txtGenauigkeitDatum.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtGenauigkeitDatum.DataFilter = ""
         Me.txtGenauigkeitDatum.DataTable = Nothing
-        Me.txtGenauigkeitDatum.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.ValueOnly
+        Me.txtGenauigkeitDatum.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtGenauigkeitDatum.DisplayMember = ""
         Me.txtGenauigkeitDatum.ExcludeSearchColumns = CType(resources.GetObject("txtGenauigkeitDatum.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtGenauigkeitDatum.InfoText = ""
@@ -284,7 +284,7 @@ Partial Class frmEditBeobachtung
         Me.txtGenauigkeitDatum.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtGenauigkeitDatum.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtGenauigkeitDatum.Ticks = CType(0, Long)
-        Me.txtGenauigkeitDatum.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Text
+        Me.txtGenauigkeitDatum.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Entry
         Me.txtGenauigkeitDatum.Value = ""
         Me.txtGenauigkeitDatum.ValueMember = ""
         Me.txtGenauigkeitDatum.VisibleColumns = CType(resources.GetObject("txtGenauigkeitDatum.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -301,7 +301,7 @@ Partial Class frmEditBeobachtung
         Me.txtBeringer.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtBeringer.DataFilter = ""
         Me.txtBeringer.DataTable = Nothing
-        Me.txtBeringer.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.ValueOnly
+        Me.txtBeringer.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtBeringer.DisplayMember = ""
         Me.txtBeringer.ExcludeSearchColumns = CType(resources.GetObject("txtBeringer.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtBeringer.InfoText = ""
@@ -348,7 +348,7 @@ Partial Class frmEditBeobachtung
         Me.txtBeringer.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBeringer.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtBeringer.Ticks = CType(0, Long)
-        Me.txtBeringer.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Text
+        Me.txtBeringer.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Entry
         Me.txtBeringer.Value = ""
         Me.txtBeringer.ValueMember = ""
         Me.txtBeringer.VisibleColumns = CType(resources.GetObject("txtBeringer.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -441,12 +441,12 @@ Partial Class frmEditBeobachtung
         Me.txtAnzahlUnberingt.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAnzahlUnberingt.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAnzahlUnberingt.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAnzahlUnberingt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtAnzahlUnberingt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAnzahlUnberingt.ButtonImageUser = Nothing
         Me.txtAnzahlUnberingt.ButtonTabStop = False
         Me.txtAnzahlUnberingt.ButtonToolTip = ""
         Me.txtAnzahlUnberingt.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAnzahlUnberingt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CheckAll
+        Me.txtAnzahlUnberingt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtAnzahlUnberingt.ContextMenuInt = Nothing
         Me.txtAnzahlUnberingt.DisplayMember = ""
         Me.txtAnzahlUnberingt.DisplayText = ""
@@ -494,7 +494,7 @@ Partial Class frmEditBeobachtung
         Me.txtAnzahlUnberingt.TextColor = System.Drawing.Color.Black
         Me.txtAnzahlUnberingt.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAnzahlUnberingt.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAnzahlUnberingt.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtAnzahlUnberingt.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAnzahlUnberingt.Value = ""
         Me.txtAnzahlUnberingt.ValueMember = ""
         '
@@ -517,7 +517,7 @@ Partial Class frmEditBeobachtung
         Me.GridGroupingControlNestVerweise.ColumnCaptions = CType(resources.GetObject("GridGroupingControlNestVerweise.ColumnCaptions"), System.Collections.Generic.Dictionary(Of String, String))
         Me.GridGroupingControlNestVerweise.ColumnMinWidth = 100
         Me.GridGroupingControlNestVerweise.ExcludeColumns = CType(resources.GetObject("GridGroupingControlNestVerweise.ExcludeColumns"), System.Collections.Generic.List(Of String))
-        Me.GridGroupingControlNestVerweise.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.ValueInGrid
+        Me.GridGroupingControlNestVerweise.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.Simple
         Me.GridGroupingControlNestVerweise.HeaderTextColor = System.Drawing.Color.Black
         Me.GridGroupingControlNestVerweise.InternContextmenuOnHeaders_Enabled = False
         Me.GridGroupingControlNestVerweise.InternContextmenuOnHeaders_ShowColumnSchema = False
@@ -538,7 +538,7 @@ Partial Class frmEditBeobachtung
         Me.GridGroupingControlNestVerweise.IsUseGridLines = False
         Me.GridGroupingControlNestVerweise.IsUseInternColumnRemove = False
         Me.GridGroupingControlNestVerweise.IsUseInternColumnSelection = False
-        Me.GridGroupingControlNestVerweise.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.StandardGrid
+        Me.GridGroupingControlNestVerweise.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.[Default]
         Me.GridGroupingControlNestVerweise.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.Small
         Me.GridGroupingControlNestVerweise.Location = New System.Drawing.Point(0, 0)
         Me.GridGroupingControlNestVerweise.MaxRowsFilterBar = 50000
@@ -621,7 +621,7 @@ Partial Class frmEditBeobachtung
         Me.txtBStatus1B.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtBStatus1B.DataFilter = ""
         Me.txtBStatus1B.DataTable = Nothing
-        Me.txtBStatus1B.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.ValueOnly
+        Me.txtBStatus1B.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtBStatus1B.DisplayMember = ""
         Me.txtBStatus1B.ExcludeSearchColumns = CType(resources.GetObject("txtBStatus1B.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtBStatus1B.InfoText = ""
@@ -668,7 +668,7 @@ Partial Class frmEditBeobachtung
         Me.txtBStatus1B.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBStatus1B.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtBStatus1B.Ticks = CType(0, Long)
-        Me.txtBStatus1B.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Text
+        Me.txtBStatus1B.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Entry
         Me.txtBStatus1B.Value = ""
         Me.txtBStatus1B.ValueMember = ""
         Me.txtBStatus1B.VisibleColumns = CType(resources.GetObject("txtBStatus1B.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -685,7 +685,7 @@ Partial Class frmEditBeobachtung
         Me.txtBrutstatusB.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtBrutstatusB.DataFilter = ""
         Me.txtBrutstatusB.DataTable = Nothing
-        Me.txtBrutstatusB.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.ValueOnly
+        Me.txtBrutstatusB.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtBrutstatusB.DisplayMember = ""
         Me.txtBrutstatusB.ExcludeSearchColumns = CType(resources.GetObject("txtBrutstatusB.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtBrutstatusB.InfoText = ""
@@ -732,7 +732,7 @@ Partial Class frmEditBeobachtung
         Me.txtBrutstatusB.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBrutstatusB.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtBrutstatusB.Ticks = CType(0, Long)
-        Me.txtBrutstatusB.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Text
+        Me.txtBrutstatusB.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Entry
         Me.txtBrutstatusB.Value = ""
         Me.txtBrutstatusB.ValueMember = ""
         Me.txtBrutstatusB.VisibleColumns = CType(resources.GetObject("txtBrutstatusB.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -749,7 +749,7 @@ Partial Class frmEditBeobachtung
         Me.txtBStatus3B.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtBStatus3B.DataFilter = ""
         Me.txtBStatus3B.DataTable = Nothing
-        Me.txtBStatus3B.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.ValueOnly
+        Me.txtBStatus3B.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtBStatus3B.DisplayMember = ""
         Me.txtBStatus3B.ExcludeSearchColumns = CType(resources.GetObject("txtBStatus3B.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtBStatus3B.InfoText = ""
@@ -796,7 +796,7 @@ Partial Class frmEditBeobachtung
         Me.txtBStatus3B.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBStatus3B.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtBStatus3B.Ticks = CType(0, Long)
-        Me.txtBStatus3B.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Text
+        Me.txtBStatus3B.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Entry
         Me.txtBStatus3B.Value = ""
         Me.txtBStatus3B.ValueMember = ""
         Me.txtBStatus3B.VisibleColumns = CType(resources.GetObject("txtBStatus3B.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -813,7 +813,7 @@ Partial Class frmEditBeobachtung
         Me.txtBStatus4B.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtBStatus4B.DataFilter = ""
         Me.txtBStatus4B.DataTable = Nothing
-        Me.txtBStatus4B.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.ValueOnly
+        Me.txtBStatus4B.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtBStatus4B.DisplayMember = ""
         Me.txtBStatus4B.ExcludeSearchColumns = CType(resources.GetObject("txtBStatus4B.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtBStatus4B.InfoText = ""
@@ -860,7 +860,7 @@ Partial Class frmEditBeobachtung
         Me.txtBStatus4B.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBStatus4B.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtBStatus4B.Ticks = CType(0, Long)
-        Me.txtBStatus4B.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Text
+        Me.txtBStatus4B.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Entry
         Me.txtBStatus4B.Value = ""
         Me.txtBStatus4B.ValueMember = ""
         Me.txtBStatus4B.VisibleColumns = CType(resources.GetObject("txtBStatus4B.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -877,7 +877,7 @@ Partial Class frmEditBeobachtung
         Me.txtQualitaetB.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtQualitaetB.DataFilter = ""
         Me.txtQualitaetB.DataTable = Nothing
-        Me.txtQualitaetB.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.ValueOnly
+        Me.txtQualitaetB.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtQualitaetB.DisplayMember = ""
         Me.txtQualitaetB.ExcludeSearchColumns = CType(resources.GetObject("txtQualitaetB.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtQualitaetB.InfoText = ""

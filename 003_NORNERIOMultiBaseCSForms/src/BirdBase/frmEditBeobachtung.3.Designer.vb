@@ -42,7 +42,7 @@ Private Sub InitializeComponentPart3()
         Me.txtQualitaetB.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtQualitaetB.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtQualitaetB.Ticks = CType(0, Long)
-        Me.txtQualitaetB.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Text
+        Me.txtQualitaetB.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Entry
         Me.txtQualitaetB.Value = ""
         Me.txtQualitaetB.ValueMember = ""
         Me.txtQualitaetB.VisibleColumns = CType(resources.GetObject("txtQualitaetB.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -74,7 +74,7 @@ Private Sub InitializeComponentPart3()
         Me.txtFundzustandW.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtFundzustandW.DataFilter = ""
         Me.txtFundzustandW.DataTable = Nothing
-        Me.txtFundzustandW.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DisplayMember
+        Me.txtFundzustandW.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtFundzustandW.DisplayMember = ""
         Me.txtFundzustandW.ExcludeSearchColumns = CType(resources.GetObject("txtFundzustandW.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtFundzustandW.InfoText = ""
@@ -121,7 +121,7 @@ Private Sub InitializeComponentPart3()
         Me.txtFundzustandW.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtFundzustandW.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtFundzustandW.Ticks = CType(0, Long)
-        Me.txtFundzustandW.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Text
+        Me.txtFundzustandW.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Entry
         Me.txtFundzustandW.Value = ""
         Me.txtFundzustandW.ValueMember = ""
         Me.txtFundzustandW.VisibleColumns = CType(resources.GetObject("txtFundzustandW.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -138,7 +138,7 @@ Private Sub InitializeComponentPart3()
         Me.txtFundstatusW.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtFundstatusW.DataFilter = ""
         Me.txtFundstatusW.DataTable = Nothing
-        Me.txtFundstatusW.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DisplayMember
+        Me.txtFundstatusW.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtFundstatusW.DisplayMember = ""
         Me.txtFundstatusW.ExcludeSearchColumns = CType(resources.GetObject("txtFundstatusW.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtFundstatusW.InfoText = ""
@@ -185,7 +185,7 @@ Private Sub InitializeComponentPart3()
         Me.txtFundstatusW.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtFundstatusW.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtFundstatusW.Ticks = CType(0, Long)
-        Me.txtFundstatusW.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Text
+        Me.txtFundstatusW.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Entry
         Me.txtFundstatusW.Value = ""
         Me.txtFundstatusW.ValueMember = ""
         Me.txtFundstatusW.VisibleColumns = CType(resources.GetObject("txtFundstatusW.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -202,7 +202,7 @@ Private Sub InitializeComponentPart3()
         Me.txtFundursacheW.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtFundursacheW.DataFilter = ""
         Me.txtFundursacheW.DataTable = Nothing
-        Me.txtFundursacheW.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DisplayMember
+        Me.txtFundursacheW.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtFundursacheW.DisplayMember = ""
         Me.txtFundursacheW.ExcludeSearchColumns = CType(resources.GetObject("txtFundursacheW.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtFundursacheW.InfoText = ""
@@ -249,7 +249,7 @@ Private Sub InitializeComponentPart3()
         Me.txtFundursacheW.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtFundursacheW.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtFundursacheW.Ticks = CType(0, Long)
-        Me.txtFundursacheW.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Text
+        Me.txtFundursacheW.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Entry
         Me.txtFundursacheW.Value = ""
         Me.txtFundursacheW.ValueMember = ""
         Me.txtFundursacheW.VisibleColumns = CType(resources.GetObject("txtFundursacheW.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -266,7 +266,7 @@ Private Sub InitializeComponentPart3()
         Me.txtQualitaetW.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtQualitaetW.DataFilter = ""
         Me.txtQualitaetW.DataTable = Nothing
-        Me.txtQualitaetW.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DisplayMember
+        Me.txtQualitaetW.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtQualitaetW.DisplayMember = ""
         Me.txtQualitaetW.ExcludeSearchColumns = CType(resources.GetObject("txtQualitaetW.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtQualitaetW.InfoText = ""
@@ -313,7 +313,7 @@ Private Sub InitializeComponentPart3()
         Me.txtQualitaetW.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtQualitaetW.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtQualitaetW.Ticks = CType(0, Long)
-        Me.txtQualitaetW.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Text
+        Me.txtQualitaetW.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Entry
         Me.txtQualitaetW.Value = ""
         Me.txtQualitaetW.ValueMember = ""
         Me.txtQualitaetW.VisibleColumns = CType(resources.GetObject("txtQualitaetW.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -330,7 +330,7 @@ Private Sub InitializeComponentPart3()
         Me.txtBrutstatusW.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtBrutstatusW.DataFilter = ""
         Me.txtBrutstatusW.DataTable = Nothing
-        Me.txtBrutstatusW.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DisplayMember
+        Me.txtBrutstatusW.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtBrutstatusW.DisplayMember = ""
         Me.txtBrutstatusW.ExcludeSearchColumns = CType(resources.GetObject("txtBrutstatusW.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtBrutstatusW.InfoText = ""
@@ -377,7 +377,7 @@ Private Sub InitializeComponentPart3()
         Me.txtBrutstatusW.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBrutstatusW.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtBrutstatusW.Ticks = CType(0, Long)
-        Me.txtBrutstatusW.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Text
+        Me.txtBrutstatusW.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Entry
         Me.txtBrutstatusW.Value = ""
         Me.txtBrutstatusW.ValueMember = ""
         Me.txtBrutstatusW.VisibleColumns = CType(resources.GetObject("txtBrutstatusW.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -432,7 +432,7 @@ Private Sub InitializeComponentPart3()
         Me.txtGeschlecht.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtGeschlecht.DataFilter = ""
         Me.txtGeschlecht.DataTable = Nothing
-        Me.txtGeschlecht.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DisplayMember
+        Me.txtGeschlecht.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtGeschlecht.DisplayMember = ""
         Me.txtGeschlecht.ExcludeSearchColumns = CType(resources.GetObject("txtGeschlecht.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtGeschlecht.InfoText = ""
@@ -479,7 +479,7 @@ Private Sub InitializeComponentPart3()
         Me.txtGeschlecht.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtGeschlecht.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtGeschlecht.Ticks = CType(0, Long)
-        Me.txtGeschlecht.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Text
+        Me.txtGeschlecht.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Entry
         Me.txtGeschlecht.Value = ""
         Me.txtGeschlecht.ValueMember = ""
         Me.txtGeschlecht.VisibleColumns = CType(resources.GetObject("txtGeschlecht.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -496,7 +496,7 @@ Private Sub InitializeComponentPart3()
         Me.txtArt.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtArt.DataFilter = ""
         Me.txtArt.DataTable = Nothing
-        Me.txtArt.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DisplayMember
+        Me.txtArt.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtArt.DisplayMember = ""
         Me.txtArt.ExcludeSearchColumns = CType(resources.GetObject("txtArt.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtArt.InfoText = ""
@@ -543,7 +543,7 @@ Private Sub InitializeComponentPart3()
         Me.txtArt.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtArt.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtArt.Ticks = CType(0, Long)
-        Me.txtArt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Text
+        Me.txtArt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Entry
         Me.txtArt.Value = ""
         Me.txtArt.ValueMember = ""
         Me.txtArt.VisibleColumns = CType(resources.GetObject("txtArt.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -560,7 +560,7 @@ Private Sub InitializeComponentPart3()
         Me.txtWirtsvogel.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtWirtsvogel.DataFilter = ""
         Me.txtWirtsvogel.DataTable = Nothing
-        Me.txtWirtsvogel.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DisplayMember
+        Me.txtWirtsvogel.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtWirtsvogel.DisplayMember = ""
         Me.txtWirtsvogel.ExcludeSearchColumns = CType(resources.GetObject("txtWirtsvogel.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtWirtsvogel.InfoText = ""
@@ -607,7 +607,7 @@ Private Sub InitializeComponentPart3()
         Me.txtWirtsvogel.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtWirtsvogel.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtWirtsvogel.Ticks = CType(0, Long)
-        Me.txtWirtsvogel.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Text
+        Me.txtWirtsvogel.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Entry
         Me.txtWirtsvogel.Value = ""
         Me.txtWirtsvogel.ValueMember = ""
         Me.txtWirtsvogel.VisibleColumns = CType(resources.GetObject("txtWirtsvogel.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -624,7 +624,7 @@ Private Sub InitializeComponentPart3()
         Me.txtAlter.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtAlter.DataFilter = ""
         Me.txtAlter.DataTable = Nothing
-        Me.txtAlter.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DisplayMember
+        Me.txtAlter.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtAlter.DisplayMember = ""
         Me.txtAlter.ExcludeSearchColumns = CType(resources.GetObject("txtAlter.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtAlter.InfoText = ""
@@ -671,7 +671,7 @@ Private Sub InitializeComponentPart3()
         Me.txtAlter.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAlter.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtAlter.Ticks = CType(0, Long)
-        Me.txtAlter.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Text
+        Me.txtAlter.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Entry
         Me.txtAlter.Value = ""
         Me.txtAlter.ValueMember = ""
         Me.txtAlter.VisibleColumns = CType(resources.GetObject("txtAlter.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -747,12 +747,12 @@ Private Sub InitializeComponentPart3()
         Me.txtBemerkung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBemerkung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBemerkung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.[Nothing]
+        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtBemerkung.ButtonImageUser = Nothing
         Me.txtBemerkung.ButtonTabStop = False
         Me.txtBemerkung.ButtonToolTip = ""
         Me.txtBemerkung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.AllMustAvailable
+        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtBemerkung.ContextMenuInt = Nothing
         Me.txtBemerkung.DisplayMember = ""
         Me.txtBemerkung.DisplayText = ""
@@ -799,7 +799,7 @@ Private Sub InitializeComponentPart3()
         Me.txtBemerkung.TextColor = System.Drawing.Color.Black
         Me.txtBemerkung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBemerkung.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBemerkung.Value = ""
         Me.txtBemerkung.ValueMember = ""
         '
@@ -814,7 +814,7 @@ Private Sub InitializeComponentPart3()
         Me.txtBearbeitungsstatus.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtBearbeitungsstatus.DataFilter = ""
         Me.txtBearbeitungsstatus.DataTable = Nothing
-        Me.txtBearbeitungsstatus.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.DisplayMember
+        Me.txtBearbeitungsstatus.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Filter
         Me.txtBearbeitungsstatus.DisplayMember = ""
         Me.txtBearbeitungsstatus.ExcludeSearchColumns = CType(resources.GetObject("txtBearbeitungsstatus.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtBearbeitungsstatus.InfoText = ""
@@ -861,7 +861,7 @@ Private Sub InitializeComponentPart3()
         Me.txtBearbeitungsstatus.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBearbeitungsstatus.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtBearbeitungsstatus.Ticks = CType(0, Long)
-        Me.txtBearbeitungsstatus.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Text
+        Me.txtBearbeitungsstatus.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Entry
         Me.txtBearbeitungsstatus.Value = ""
         Me.txtBearbeitungsstatus.ValueMember = ""
         Me.txtBearbeitungsstatus.VisibleColumns = CType(resources.GetObject("txtBearbeitungsstatus.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -877,12 +877,12 @@ Private Sub InitializeComponentPart3()
         Me.txtDatumWiedervorlage.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtDatumWiedervorlage.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtDatumWiedervorlage.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtDatumWiedervorlage.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.[Nothing]
+        Me.txtDatumWiedervorlage.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtDatumWiedervorlage.ButtonImageUser = Nothing
         Me.txtDatumWiedervorlage.ButtonTabStop = False
         Me.txtDatumWiedervorlage.ButtonToolTip = ""
         Me.txtDatumWiedervorlage.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtDatumWiedervorlage.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.AllMustAvailable
+        Me.txtDatumWiedervorlage.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtDatumWiedervorlage.ContextMenuInt = Nothing
         Me.txtDatumWiedervorlage.DisplayMember = ""
         Me.txtDatumWiedervorlage.DisplayText = ""

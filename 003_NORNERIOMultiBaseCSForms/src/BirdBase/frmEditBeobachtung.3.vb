@@ -216,7 +216,7 @@ Namespace BirdBase
             ' pixels taller.
             Select Case Beobachtung.ID_FundTyp
 
-                Case clsEnums.eFundTyp.Bird
+                Case clsEnums.eFundTyp.Beringung
 
                     PanelStatusB.Visible = True
                     PanelStatusW.Visible = False
@@ -261,7 +261,7 @@ Namespace BirdBase
                 .IsUseGridLines = _App.Optionen.AppSettings.IsShowGridLines
                 .ListItemSize = _App.Optionen.ViewSettings.ListItemSize
                 .ListItemFont = _App.Optionen.ViewSettings.ListItemFont
-                .SetDataSource(_Beobachtung.DataTableVerweise(), False, True)
+                .SetDataSource(_Beobachtung.DataTableVerweise(False), False, True)
                 .SortColumn("RingnummerText", False)
             End With
             GridGroupingControlNestVerweise.EndUpdate(True)
@@ -339,7 +339,7 @@ Namespace BirdBase
 
             ' For a bird ringed by the home Zentrale with no stored date, the field is prefilled
             ' with today's date. Only the text box is set here; _Beobachtung.Datum stays empty.
-            If _Beobachtung.ID_FundTyp = clsEnums.eFundTyp.Bird Then
+            If _Beobachtung.ID_FundTyp = clsEnums.eFundTyp.Beringung Then
                 If _App.NetObjects.BirdBaseZentralen.ZentraleByCode(_Beobachtung.Zentrale).IsHomeZentrale = True Then
                     If txtDatum.Value = "" Then
                         txtDatum.Value = Now.ToString("dd.MM.yyyy")
@@ -403,7 +403,7 @@ Namespace BirdBase
             ' only the combos of the panel made visible there.
             Select Case _Beobachtung.ID_FundTyp
 
-                Case clsEnums.eFundTyp.Bird
+                Case clsEnums.eFundTyp.Beringung
 
                     'Vogel
                     CheckCombo(txtBStatus1B, _Beobachtung.ID_BStatus_1)

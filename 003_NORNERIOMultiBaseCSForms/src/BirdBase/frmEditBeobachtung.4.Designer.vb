@@ -44,12 +44,12 @@ Partial Public Class frmEditBeobachtung
     Me.txtStoreErrors.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
     Me.txtStoreErrors.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
     Me.txtStoreErrors.BackGroundColor = System.Drawing.Color.Empty
-    Me.txtStoreErrors.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+    Me.txtStoreErrors.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
     Me.txtStoreErrors.ButtonImageUser = Nothing
     Me.txtStoreErrors.ButtonTabStop = False
     Me.txtStoreErrors.ButtonToolTip = ""
     Me.txtStoreErrors.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.txtStoreErrors.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Comma
+    Me.txtStoreErrors.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
     Me.txtStoreErrors.ContextMenuInt = Nothing
     Me.txtStoreErrors.DisplayMember = ""
     Me.txtStoreErrors.DisplayText = ""
@@ -97,7 +97,7 @@ Partial Public Class frmEditBeobachtung
     Me.txtStoreErrors.TextColor = System.Drawing.Color.Black
     Me.txtStoreErrors.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtStoreErrors.TextReadOnlyColor = System.Drawing.Color.Black
-    Me.txtStoreErrors.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+    Me.txtStoreErrors.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
     Me.txtStoreErrors.Value = ""
     Me.txtStoreErrors.ValueMember = ""
     Me.PanelDataMiddleRight.Controls.Add(Me.Header_Sonderkennzeichen)
@@ -133,12 +133,12 @@ Partial Public Class frmEditBeobachtung
     Me.txtSonderkennzeichen.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
     Me.txtSonderkennzeichen.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
     Me.txtSonderkennzeichen.BackGroundColor = System.Drawing.Color.Empty
-    Me.txtSonderkennzeichen.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+    Me.txtSonderkennzeichen.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
     Me.txtSonderkennzeichen.ButtonImageUser = Nothing
     Me.txtSonderkennzeichen.ButtonTabStop = False
     Me.txtSonderkennzeichen.ButtonToolTip = ""
     Me.txtSonderkennzeichen.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.txtSonderkennzeichen.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Comma
+    Me.txtSonderkennzeichen.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
     Me.txtSonderkennzeichen.ContextMenuInt = Nothing
     Me.txtSonderkennzeichen.DisplayMember = ""
     Me.txtSonderkennzeichen.DisplayText = ""
@@ -186,7 +186,7 @@ Partial Public Class frmEditBeobachtung
     Me.txtSonderkennzeichen.TextColor = System.Drawing.Color.Black
     Me.txtSonderkennzeichen.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtSonderkennzeichen.TextReadOnlyColor = System.Drawing.Color.Black
-    Me.txtSonderkennzeichen.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+    Me.txtSonderkennzeichen.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
     Me.txtSonderkennzeichen.Value = ""
     Me.txtSonderkennzeichen.ValueMember = ""
     Me.txtSonderkennzeichenInhalt.AccessibleName = "Inhalt"
@@ -198,7 +198,7 @@ Partial Public Class frmEditBeobachtung
     Me.txtSonderkennzeichenInhalt.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
     Me.txtSonderkennzeichenInhalt.DataFilter = ""
     Me.txtSonderkennzeichenInhalt.DataTable = Nothing
-    Me.txtSonderkennzeichenInhalt.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Table
+    Me.txtSonderkennzeichenInhalt.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.AlwaysWithAllRecords
     Me.txtSonderkennzeichenInhalt.DisplayMember = ""
     Me.txtSonderkennzeichenInhalt.ExcludeSearchColumns = CType(resources.GetObject("txtSonderkennzeichenInhalt.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
     Me.txtSonderkennzeichenInhalt.InfoText = ""
@@ -245,7 +245,7 @@ Partial Public Class frmEditBeobachtung
     Me.txtSonderkennzeichenInhalt.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtSonderkennzeichenInhalt.TextReadOnlyColor = System.Drawing.Color.Black
     Me.txtSonderkennzeichenInhalt.Ticks = CType(0, Long)
-    Me.txtSonderkennzeichenInhalt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Text
+    Me.txtSonderkennzeichenInhalt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Entry
     Me.txtSonderkennzeichenInhalt.Value = ""
     Me.txtSonderkennzeichenInhalt.ValueMember = ""
     Me.txtSonderkennzeichenInhalt.VisibleColumns = CType(resources.GetObject("txtSonderkennzeichenInhalt.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -259,7 +259,7 @@ Partial Public Class frmEditBeobachtung
     Me.txtSonderkennzeichenArt.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
     Me.txtSonderkennzeichenArt.DataFilter = ""
     Me.txtSonderkennzeichenArt.DataTable = Nothing
-    Me.txtSonderkennzeichenArt.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Table
+    Me.txtSonderkennzeichenArt.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.AlwaysWithAllRecords
     Me.txtSonderkennzeichenArt.DisplayMember = ""
     Me.txtSonderkennzeichenArt.ExcludeSearchColumns = CType(resources.GetObject("txtSonderkennzeichenArt.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
     Me.txtSonderkennzeichenArt.InfoText = ""
@@ -306,7 +306,7 @@ Partial Public Class frmEditBeobachtung
     Me.txtSonderkennzeichenArt.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtSonderkennzeichenArt.TextReadOnlyColor = System.Drawing.Color.Black
     Me.txtSonderkennzeichenArt.Ticks = CType(0, Long)
-    Me.txtSonderkennzeichenArt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Text
+    Me.txtSonderkennzeichenArt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Entry
     Me.txtSonderkennzeichenArt.Value = ""
     Me.txtSonderkennzeichenArt.ValueMember = ""
     Me.txtSonderkennzeichenArt.VisibleColumns = CType(resources.GetObject("txtSonderkennzeichenArt.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -346,12 +346,12 @@ Partial Public Class frmEditBeobachtung
     Me.txtGewicht.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
     Me.txtGewicht.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
     Me.txtGewicht.BackGroundColor = System.Drawing.Color.Empty
-    Me.txtGewicht.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+    Me.txtGewicht.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
     Me.txtGewicht.ButtonImageUser = Nothing
     Me.txtGewicht.ButtonTabStop = False
     Me.txtGewicht.ButtonToolTip = ""
     Me.txtGewicht.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.txtGewicht.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Comma
+    Me.txtGewicht.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
     Me.txtGewicht.ContextMenuInt = Nothing
     Me.txtGewicht.DisplayMember = ""
     Me.txtGewicht.DisplayText = ""
@@ -399,7 +399,7 @@ Partial Public Class frmEditBeobachtung
     Me.txtGewicht.TextColor = System.Drawing.Color.Black
     Me.txtGewicht.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtGewicht.TextReadOnlyColor = System.Drawing.Color.Black
-    Me.txtGewicht.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+    Me.txtGewicht.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
     Me.txtGewicht.Value = ""
     Me.txtGewicht.ValueMember = ""
     Me.txtTeilfederlaenge.AccessibleName = "Teilfederlänge (mm)"
@@ -410,12 +410,12 @@ Partial Public Class frmEditBeobachtung
     Me.txtTeilfederlaenge.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
     Me.txtTeilfederlaenge.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
     Me.txtTeilfederlaenge.BackGroundColor = System.Drawing.Color.Empty
-    Me.txtTeilfederlaenge.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+    Me.txtTeilfederlaenge.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
     Me.txtTeilfederlaenge.ButtonImageUser = Nothing
     Me.txtTeilfederlaenge.ButtonTabStop = False
     Me.txtTeilfederlaenge.ButtonToolTip = ""
     Me.txtTeilfederlaenge.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.txtTeilfederlaenge.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Comma
+    Me.txtTeilfederlaenge.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
     Me.txtTeilfederlaenge.ContextMenuInt = Nothing
     Me.txtTeilfederlaenge.DisplayMember = ""
     Me.txtTeilfederlaenge.DisplayText = ""
@@ -463,7 +463,7 @@ Partial Public Class frmEditBeobachtung
     Me.txtTeilfederlaenge.TextColor = System.Drawing.Color.Black
     Me.txtTeilfederlaenge.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtTeilfederlaenge.TextReadOnlyColor = System.Drawing.Color.Black
-    Me.txtTeilfederlaenge.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+    Me.txtTeilfederlaenge.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
     Me.txtTeilfederlaenge.Value = ""
     Me.txtTeilfederlaenge.ValueMember = ""
     Me.txtFluegellaenge.AccessibleName = "Flügellänge (mm)"
@@ -474,12 +474,12 @@ Partial Public Class frmEditBeobachtung
     Me.txtFluegellaenge.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
     Me.txtFluegellaenge.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
     Me.txtFluegellaenge.BackGroundColor = System.Drawing.Color.Empty
-    Me.txtFluegellaenge.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+    Me.txtFluegellaenge.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
     Me.txtFluegellaenge.ButtonImageUser = Nothing
     Me.txtFluegellaenge.ButtonTabStop = False
     Me.txtFluegellaenge.ButtonToolTip = ""
     Me.txtFluegellaenge.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.txtFluegellaenge.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Comma
+    Me.txtFluegellaenge.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
     Me.txtFluegellaenge.ContextMenuInt = Nothing
     Me.txtFluegellaenge.DisplayMember = ""
     Me.txtFluegellaenge.DisplayText = ""
@@ -527,7 +527,7 @@ Partial Public Class frmEditBeobachtung
     Me.txtFluegellaenge.TextColor = System.Drawing.Color.Black
     Me.txtFluegellaenge.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
     Me.txtFluegellaenge.TextReadOnlyColor = System.Drawing.Color.Black
-    Me.txtFluegellaenge.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+    Me.txtFluegellaenge.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
     Me.txtFluegellaenge.Value = ""
     Me.txtFluegellaenge.ValueMember = ""
     Me.FormFooter.ApplyButtonEnabled = True
@@ -598,12 +598,12 @@ Partial Public Class frmEditBeobachtung
     Me.txtFett.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
     Me.txtFett.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
     Me.txtFett.BackGroundColor = System.Drawing.Color.Empty
-    Me.txtFett.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+    Me.txtFett.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
     Me.txtFett.ButtonImageUser = Nothing
     Me.txtFett.ButtonTabStop = False
     Me.txtFett.ButtonToolTip = ""
     Me.txtFett.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-    Me.txtFett.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Comma
+    Me.txtFett.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
   End Sub
 End Class
 End Namespace

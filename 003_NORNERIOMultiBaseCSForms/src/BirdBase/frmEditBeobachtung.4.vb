@@ -47,7 +47,7 @@ Namespace BirdBase
             Select Case Beobachtung.ID_FundTyp
                 Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eFundTyp.Beringung
                     Select Case oZentrale
-                        Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.ePersonentyp.IstZentrale
+                        Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.ePersonentyp.BirdBase_Zentrale
                             txtBeringer.Label = "Beringer"
                             Me.ToolTip.SetToolTip(Me.Header_Allgemein, "Beringer")
                             ' ZentraleByCode is only called with a non-blank code. A blank code
@@ -64,14 +64,14 @@ Namespace BirdBase
                                     Me.ToolTip.SetToolTip(Me.Header_Allgemein, "Beringer ist Beringer der Zentrale " & sZentrale)
                                 End If
                             End If
-                        Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.ePersonentyp.IstBerufsberinger
+                        Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.ePersonentyp.BirdBase_Beringer
                             txtBeringer.Label = "Beringer (Zentrale)"
                         Case Else
                             txtBeringer.Label = "Beringer"
                     End Select
                 Case Else
                     Select Case oZentrale
-                        Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.ePersonentyp.IstZentrale
+                        Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.ePersonentyp.BirdBase_Zentrale
                             txtBeringer.Label = "Finder"
                             Me.ToolTip.SetToolTip(Me.Header_Allgemein, "Finder")
                             If Not sZentrale.Trim = "" Then
@@ -84,7 +84,7 @@ Namespace BirdBase
                                     Me.ToolTip.SetToolTip(Me.Header_Allgemein, "Finder ist Beringer der Zentrale " & sZentrale)
                                 End If
                             End If
-                        Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.ePersonentyp.IstBerufsberinger
+                        Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.ePersonentyp.BirdBase_Beringer
                             txtBeringer.Label = "Finder (Zentrale)"
                         Case Else
                             txtBeringer.Label = "Finder"
@@ -98,37 +98,37 @@ Namespace BirdBase
             sHeaderTextAllgemein.Clear()
             sHeaderTextOrt.Clear()
             If Not Valid_Ort Is Nothing Then
-                If Valid_Ort.IsOrtstyp(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eOrtstyp.Referenzort) Then
-                    sHeaderTextOrt.Append("Der angegebene Ort ist ein Referenzort.")
-                    sHeaderTextAllgemein.Append("Referenzort")
-                    Select Case Valid_Ort.ID_Qualitaet
-                        Case clsEnums.eQualitaet.freigegeben
-                            oImageOrt = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.ag_generic_ticket_16)
-
-                            ' A separator is added only when text is already present, which builds
-                            ' e.g. "Referenzort, geprüft, minutengenau" for the heading and the
-                            ' same facts one per line for the tooltip.
-                            If sHeaderTextOrt.Length > 0 Then sHeaderTextOrt.Append(System.Environment.NewLine)
-                            sHeaderTextOrt.Append("Der angegebene Ort ist geprüft.")
-                            If sHeaderTextAllgemein.Length > 0 Then sHeaderTextAllgemein.Append(", ")
-                            sHeaderTextAllgemein.Append("geprüft")
-                        ' An unreleased Referenzort gets an icon. An unreleased Fundort leaves
-                        ' oImageOrt at Nothing, which clears the header icon below.
-                        Case Else
-                            oImageOrt = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Heart)
-                    End Select
-                ElseIf Valid_Ort.IsOrtstyp(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eOrtstyp.Fundort) Then
-                    sHeaderTextOrt.Append("Der angegebene Ort ist ein Fundort.")
-                    sHeaderTextAllgemein.Append("Fundort")
-                    Select Case Valid_Ort.ID_Qualitaet
-                        Case clsEnums.eQualitaet.freigegeben
-                            oImageOrt = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.FundortGeprueft)
-                            If sHeaderTextOrt.Length > 0 Then sHeaderTextOrt.Append(System.Environment.NewLine)
-                            sHeaderTextOrt.Append("Der angegebene Ort ist geprüft.")
-                            If sHeaderTextAllgemein.Length > 0 Then sHeaderTextAllgemein.Append(", ")
-                            sHeaderTextAllgemein.Append("geprüft")
-                    End Select
-                End If
+                ' set aside (no eOrtstyp/eQualitaet in this version): If Valid_Ort.IsOrtstyp(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eOrtstyp.Referenzort) Then
+                    ' set aside (no eOrtstyp/eQualitaet in this version): sHeaderTextOrt.Append("Der angegebene Ort ist ein Referenzort.")
+                    ' set aside (no eOrtstyp/eQualitaet in this version): sHeaderTextAllgemein.Append("Referenzort")
+                    ' set aside (no eOrtstyp/eQualitaet in this version): Select Case Valid_Ort.ID_Qualitaet
+                        ' set aside (no eOrtstyp/eQualitaet in this version): Case clsEnums.eQualitaet.freigegeben
+                            ' set aside (no eOrtstyp/eQualitaet in this version): oImageOrt = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.ag_generic_ticket_16)
+' set aside (no eOrtstyp/eQualitaet in this version): 
+                            ' set aside (no eOrtstyp/eQualitaet in this version): ' A separator is added only when text is already present, which builds
+                            ' set aside (no eOrtstyp/eQualitaet in this version): ' e.g. "Referenzort, geprüft, minutengenau" for the heading and the
+                            ' set aside (no eOrtstyp/eQualitaet in this version): ' same facts one per line for the tooltip.
+                            ' set aside (no eOrtstyp/eQualitaet in this version): If sHeaderTextOrt.Length > 0 Then sHeaderTextOrt.Append(System.Environment.NewLine)
+                            ' set aside (no eOrtstyp/eQualitaet in this version): sHeaderTextOrt.Append("Der angegebene Ort ist geprüft.")
+                            ' set aside (no eOrtstyp/eQualitaet in this version): If sHeaderTextAllgemein.Length > 0 Then sHeaderTextAllgemein.Append(", ")
+                            ' set aside (no eOrtstyp/eQualitaet in this version): sHeaderTextAllgemein.Append("geprüft")
+                        ' set aside (no eOrtstyp/eQualitaet in this version): ' An unreleased Referenzort gets an icon. An unreleased Fundort leaves
+                        ' set aside (no eOrtstyp/eQualitaet in this version): ' oImageOrt at Nothing, which clears the header icon below.
+                        ' set aside (no eOrtstyp/eQualitaet in this version): Case Else
+                            ' set aside (no eOrtstyp/eQualitaet in this version): oImageOrt = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Heart)
+                    ' set aside (no eOrtstyp/eQualitaet in this version): End Select
+                ' set aside (no eOrtstyp/eQualitaet in this version): ElseIf Valid_Ort.IsOrtstyp(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eOrtstyp.Fundort) Then
+                    ' set aside (no eOrtstyp/eQualitaet in this version): sHeaderTextOrt.Append("Der angegebene Ort ist ein Fundort.")
+                    ' set aside (no eOrtstyp/eQualitaet in this version): sHeaderTextAllgemein.Append("Fundort")
+                    ' set aside (no eOrtstyp/eQualitaet in this version): Select Case Valid_Ort.ID_Qualitaet
+                        ' set aside (no eOrtstyp/eQualitaet in this version): Case clsEnums.eQualitaet.freigegeben
+                            ' set aside (no eOrtstyp/eQualitaet in this version): oImageOrt = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.FundortGeprueft)
+                            ' set aside (no eOrtstyp/eQualitaet in this version): If sHeaderTextOrt.Length > 0 Then sHeaderTextOrt.Append(System.Environment.NewLine)
+                            ' set aside (no eOrtstyp/eQualitaet in this version): sHeaderTextOrt.Append("Der angegebene Ort ist geprüft.")
+                            ' set aside (no eOrtstyp/eQualitaet in this version): If sHeaderTextAllgemein.Length > 0 Then sHeaderTextAllgemein.Append(", ")
+                            ' set aside (no eOrtstyp/eQualitaet in this version): sHeaderTextAllgemein.Append("geprüft")
+                    ' set aside (no eOrtstyp/eQualitaet in this version): End Select
+                ' set aside (no eOrtstyp/eQualitaet in this version): End If
                 ' Tolerance 1 reads as seconds and 4 as minutes. 0 is judged from the coordinates,
                 ' and any other value adds no accuracy text.
                 Select Case Valid_Ort.ID_Toleranz

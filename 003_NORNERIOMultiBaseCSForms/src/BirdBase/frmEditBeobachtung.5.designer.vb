@@ -52,7 +52,7 @@ Partial Class frmEditBeobachtung
         Me.txtFett.TextColor = System.Drawing.Color.Black
         Me.txtFett.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtFett.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtFett.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtFett.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtFett.Value = ""
         Me.txtFett.ValueMember = ""
         '
@@ -66,12 +66,12 @@ Partial Class frmEditBeobachtung
         Me.txtMuskel.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtMuskel.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtMuskel.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtMuskel.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.NONE
+        Me.txtMuskel.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtMuskel.ButtonImageUser = Nothing
         Me.txtMuskel.ButtonTabStop = False
         Me.txtMuskel.ButtonToolTip = ""
         Me.txtMuskel.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtMuskel.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ascending
+        Me.txtMuskel.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtMuskel.ContextMenuInt = Nothing
         Me.txtMuskel.DisplayMember = ""
         Me.txtMuskel.DisplayText = ""
@@ -119,7 +119,7 @@ Partial Class frmEditBeobachtung
         Me.txtMuskel.TextColor = System.Drawing.Color.Black
         Me.txtMuskel.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtMuskel.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtMuskel.Type = NORNERIO.Standard.Controls.Eingabe.eType.String
+        Me.txtMuskel.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtMuskel.Value = ""
         Me.txtMuskel.ValueMember = ""
         '

@@ -34,11 +34,11 @@ Partial Public Class frmEditBeobachtung
                 ' The region is picked for the entered date when it parses, otherwise the
                 ' currently valid one; TK25 is preferred, Quadrant is the fallback.
                 If IsDate(txtDatum.Value) Then
-                    myRegionMapping = Valid_Ort.FirstRegion_Datum(clsEnums.eRegionTyp.TK25, CDate(txtDatum.Value))
-                    If myRegionMapping Is Nothing Then myRegionMapping = Valid_Ort.FirstRegion_Datum(clsEnums.eRegionTyp.Quadrant, CDate(txtDatum.Value))
+                    myRegionMapping = Valid_Ort.FirstRegion_Datum(clsEnums.eRegionTyp.Kreis, CDate(txtDatum.Value))
+                    If myRegionMapping Is Nothing Then myRegionMapping = Valid_Ort.FirstRegion_Datum(clsEnums.eRegionTyp.Region, CDate(txtDatum.Value))
                 Else
-                    myRegionMapping = Valid_Ort.FirstRegion_Valid(clsEnums.eRegionTyp.TK25)
-                    If myRegionMapping Is Nothing Then myRegionMapping = Valid_Ort.FirstRegion_Valid(clsEnums.eRegionTyp.Quadrant)
+                    myRegionMapping = Valid_Ort.FirstRegion_Valid(clsEnums.eRegionTyp.Kreis)
+                    If myRegionMapping Is Nothing Then myRegionMapping = Valid_Ort.FirstRegion_Valid(clsEnums.eRegionTyp.Region)
                 End If
 
                 If myRegionMapping IsNot Nothing Then mySB.Append($" ({myRegionMapping.Region})")
@@ -86,7 +86,7 @@ Partial Public Class frmEditBeobachtung
         If Beringung Is Nothing Then Exit Sub
 
         ' Dead finds keep their own marks.
-        If _Beobachtung.ID_FundTyp = clsEnums.eFundTypen.Totfund Then Exit Sub
+        ' set aside (no Totfund find type in this version): If _Beobachtung.ID_FundTyp = clsEnums.eFundTypen.Totfund Then Exit Sub
 
         CheckCombo(txtSonderkennzeichenArt, CStr(Beringung.ID_ArtSonderkennzeichen))
         CheckCombo(txtSonderkennzeichenInhalt, CStr(Beringung.ID_InhaltSonderkennzeichen))

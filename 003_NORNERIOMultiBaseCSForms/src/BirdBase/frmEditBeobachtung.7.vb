@@ -74,72 +74,72 @@ Partial Public Class frmEditBeobachtung
                 'Alias #########################################################################
 
             Case 400003
-                AddAlias(clsEnums.eAliasTyp.V, True)
+                AddAlias(clsEnums.eAliasTyp.VerweisBeobachter, True)
 
             Case 400001
-                AddAlias(clsEnums.eAliasTyp.A, True)
+                AddAlias(clsEnums.eAliasTyp.Umberingung, True)
 
             Case 400002
-                AddAlias(clsEnums.eAliasTyp.D, True)
+                AddAlias(clsEnums.eAliasTyp.Zusatzring, True)
 
 
             Case 400006
-                AddAlias(clsEnums.eAliasTyp.V, False)
+                AddAlias(clsEnums.eAliasTyp.VerweisBeobachter, False)
 
             Case 400004
-                AddAlias(clsEnums.eAliasTyp.A, False)
+                AddAlias(clsEnums.eAliasTyp.Umberingung, False)
 
             Case 400005
-                AddAlias(clsEnums.eAliasTyp.D, False)
+                AddAlias(clsEnums.eAliasTyp.Zusatzring, False)
 
 
                 'Verweise #####################################################################
 
             Case 500001
-                CreateVerweis(clsEnums.eVerweisTyp.Neststandort, clsEnums.eVerweisTyp.Neststandort, True, True)
+                CreateVerweis(clsEnums.eVerweisTyp.Jungvogel, clsEnums.eVerweisTyp.Jungvogel, True, True)
             Case 500003
-                CreateVerweis(clsEnums.eVerweisTyp.Fremdvogel, clsEnums.eVerweisTyp.Fremdvogel, True, False)
+                CreateVerweis(clsEnums.eVerweisTyp.Altvogel, clsEnums.eVerweisTyp.Altvogel, True, False)
             Case 500005
-                CreateVerweis(clsEnums.eVerweisTyp.Neststandort, clsEnums.eVerweisTyp.Fremdvogel, True, False)
+                CreateVerweis(clsEnums.eVerweisTyp.Jungvogel, clsEnums.eVerweisTyp.Altvogel, True, False)
             Case 500007
-                CreateVerweis(clsEnums.eVerweisTyp.Fremdvogel, clsEnums.eVerweisTyp.Neststandort, True, True)
+                CreateVerweis(clsEnums.eVerweisTyp.Altvogel, clsEnums.eVerweisTyp.Jungvogel, True, True)
 
             Case 500002
-                CreateVerweis(clsEnums.eVerweisTyp.Neststandort, clsEnums.eVerweisTyp.Neststandort, False, True)
+                CreateVerweis(clsEnums.eVerweisTyp.Jungvogel, clsEnums.eVerweisTyp.Jungvogel, False, True)
             Case 500004
-                CreateVerweis(clsEnums.eVerweisTyp.Fremdvogel, clsEnums.eVerweisTyp.Fremdvogel, False, False)
+                CreateVerweis(clsEnums.eVerweisTyp.Altvogel, clsEnums.eVerweisTyp.Altvogel, False, False)
             Case 500006
-                CreateVerweis(clsEnums.eVerweisTyp.Neststandort, clsEnums.eVerweisTyp.Fremdvogel, False, False)
+                CreateVerweis(clsEnums.eVerweisTyp.Jungvogel, clsEnums.eVerweisTyp.Altvogel, False, False)
             Case 500008
-                CreateVerweis(clsEnums.eVerweisTyp.Fremdvogel, clsEnums.eVerweisTyp.Neststandort, False, True)
+                CreateVerweis(clsEnums.eVerweisTyp.Altvogel, clsEnums.eVerweisTyp.Jungvogel, False, True)
 
 
             Case 600001
-                SelectVerweis(clsEnums.eVerweisTyp.Neststandort, clsEnums.eVerweisTyp.Neststandort)
+                SelectVerweis(clsEnums.eVerweisTyp.Jungvogel, clsEnums.eVerweisTyp.Jungvogel)
             Case 600002
-                SelectVerweis(clsEnums.eVerweisTyp.Fremdvogel, clsEnums.eVerweisTyp.Fremdvogel)
+                SelectVerweis(clsEnums.eVerweisTyp.Altvogel, clsEnums.eVerweisTyp.Altvogel)
             Case 600003
-                SelectVerweis(clsEnums.eVerweisTyp.Neststandort, clsEnums.eVerweisTyp.Fremdvogel)
+                SelectVerweis(clsEnums.eVerweisTyp.Jungvogel, clsEnums.eVerweisTyp.Altvogel)
             Case 600004
-                SelectVerweis(clsEnums.eVerweisTyp.Fremdvogel, clsEnums.eVerweisTyp.Neststandort)
+                SelectVerweis(clsEnums.eVerweisTyp.Altvogel, clsEnums.eVerweisTyp.Jungvogel)
 
             Case 900001
-                CreateVerweisInfo(clsEnums.eVerweisTyp.Neststandort, clsEnums.eVerweisTyp.Neststandort, True, True)
+                CreateVerweisInfo(clsEnums.eVerweisTyp.Jungvogel, clsEnums.eVerweisTyp.Jungvogel, True, True)
             Case 900003
-                CreateVerweisInfo(clsEnums.eVerweisTyp.Fremdvogel, clsEnums.eVerweisTyp.Fremdvogel, True, False)
+                CreateVerweisInfo(clsEnums.eVerweisTyp.Altvogel, clsEnums.eVerweisTyp.Altvogel, True, False)
             Case 900005
-                CreateVerweisInfo(clsEnums.eVerweisTyp.Neststandort, clsEnums.eVerweisTyp.Fremdvogel, True, False)
+                CreateVerweisInfo(clsEnums.eVerweisTyp.Jungvogel, clsEnums.eVerweisTyp.Altvogel, True, False)
             Case 900007
-                CreateVerweisInfo(clsEnums.eVerweisTyp.Fremdvogel, clsEnums.eVerweisTyp.Neststandort, True, True)
+                CreateVerweisInfo(clsEnums.eVerweisTyp.Altvogel, clsEnums.eVerweisTyp.Jungvogel, True, True)
 
             Case 900002
-                CreateVerweisInfo(clsEnums.eVerweisTyp.Neststandort, clsEnums.eVerweisTyp.Neststandort, False, True)
+                CreateVerweisInfo(clsEnums.eVerweisTyp.Jungvogel, clsEnums.eVerweisTyp.Jungvogel, False, True)
             Case 900004
-                CreateVerweisInfo(clsEnums.eVerweisTyp.Fremdvogel, clsEnums.eVerweisTyp.Fremdvogel, False, False)
+                CreateVerweisInfo(clsEnums.eVerweisTyp.Altvogel, clsEnums.eVerweisTyp.Altvogel, False, False)
             Case 900006
-                CreateVerweisInfo(clsEnums.eVerweisTyp.Neststandort, clsEnums.eVerweisTyp.Fremdvogel, False, False)
+                CreateVerweisInfo(clsEnums.eVerweisTyp.Jungvogel, clsEnums.eVerweisTyp.Altvogel, False, False)
             Case 900008
-                CreateVerweisInfo(clsEnums.eVerweisTyp.Fremdvogel, clsEnums.eVerweisTyp.Neststandort, False, True)
+                CreateVerweisInfo(clsEnums.eVerweisTyp.Altvogel, clsEnums.eVerweisTyp.Jungvogel, False, True)
 
             Case 800002
                 SetVerweiseAlter()
@@ -209,7 +209,7 @@ Partial Public Class frmEditBeobachtung
     ''' </summary>
     Private Sub SetVerweiseAlter()
 
-        Dim frmSearch As New frmListSearch("", "")
+        Dim frmSearch As New NORNERIO.Standard.Components.Forms.DevEx.frmListSearch("", "")
         Dim datasetAlter As DataTable
 
         Dim ID_Alter As Integer
@@ -223,7 +223,7 @@ Partial Public Class frmEditBeobachtung
         Me.Cursor = Cursors.WaitCursor
         System.Windows.Forms.Application.DoEvents()
 
-        datasetAlter = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BirdBaseAlter, True, 4, cID_Modul, "", "")
+        datasetAlter = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Alter, True, 4, cID_Modul, "", "")
 
         _App.NetObjects.Functions.SetStyle_ListSearch(frmSearch, _App)
 
@@ -288,7 +288,7 @@ Partial Public Class frmEditBeobachtung
     ''' </summary>
     Private Sub SetVerweiseFundtyp()
 
-        Dim frmSearch As New frmListSearch("", "")
+        Dim frmSearch As New NORNERIO.Standard.Components.Forms.DevEx.frmListSearch("", "")
         Dim datasetFundtyp As DataTable
 
         Dim ID_Fundtyp As Integer
@@ -302,7 +302,7 @@ Partial Public Class frmEditBeobachtung
         System.Windows.Forms.Application.DoEvents()
 
         ' The filter offers only these two ID_URef entries as choices.
-        datasetFundtyp = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BirdBaseFundtyp, True, 4, cID_Modul, "ID_URef=540 OR ID_URef=542", "")
+        datasetFundtyp = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FundTyp, True, 4, cID_Modul, "ID_URef=540 OR ID_URef=542", "")
 
         _App.NetObjects.Functions.SetStyle_ListSearch(frmSearch, _App)
 
@@ -364,7 +364,7 @@ Partial Public Class frmEditBeobachtung
     ''' </summary>
     Private Sub SetVerweiseGeschlecht()
 
-        Dim frmSearch As New frmListSearch("", "")
+        Dim frmSearch As New NORNERIO.Standard.Components.Forms.DevEx.frmListSearch("", "")
         Dim datasetGeschlecht As DataTable
 
         Dim ID_Geschlecht As Integer
@@ -377,7 +377,7 @@ Partial Public Class frmEditBeobachtung
         Me.Cursor = Cursors.WaitCursor
         System.Windows.Forms.Application.DoEvents()
 
-        datasetGeschlecht = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BirdgeschlechtList, True, 4, cID_Modul, "", "")
+        datasetGeschlecht = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Geschlecht, True, 4, cID_Modul, "", "")
 
         _App.NetObjects.Functions.SetStyle_ListSearch(frmSearch, _App)
 
@@ -560,14 +560,14 @@ Partial Public Class frmEditBeobachtung
             Select Case _Beobachtung.ID_FundTyp
 
                 Case clsEnums.eFundTyp.Beringung
-                    .New_Personentyp = clsEnums.ePersonentyp.Beringer
+                    .New_Personentyp = clsEnums.ePersonentyp.BirdBase_Beringer
 
                 Case Else
-                    .New_Personentyp = clsEnums.ePersonentyp.Sonstige
+                    .New_Personentyp = clsEnums.ePersonentyp.BirdBase_Finder
 
             End Select
 
-            .New_Beobachter = CStr(txtBeringer.LastText)
+            .New_Beobachter = CStr(txtBeringer.Text)
 
             If .ShowDialog(Me) = DialogResult.OK Then
                 ID_Beobachter_new = .ID_Beobachter
@@ -613,7 +613,7 @@ Partial Public Class frmEditBeobachtung
 
         Select Case ID_AliasTyp
 
-            Case clsEnums.eAliasTyp.A, clsEnums.eAliasTyp.D
+            Case clsEnums.eAliasTyp.Umberingung, clsEnums.eAliasTyp.Zusatzring
                 _frmCreateBeobachtung.IsBeringung = True
 
 
@@ -670,7 +670,7 @@ Partial Public Class frmEditBeobachtung
             Beobachtung.AddVerweis(strGUID, ID_VerweisTyp_Verweis)
 
             Select Case Beobachtung.ID_Verweistyp
-                Case clsEnums.eVerweisTyp.Neststandort
+                Case clsEnums.eVerweisTyp.Jungvogel
                     ' For a nest site, the find status is recalculated from the current number of
                     ' nest siblings, which now include the new link.
                     txtFundstatusW.Value = Functions.AnzahlJungvoegelToBStatus(Beobachtung.CountNestgeschwister)

@@ -69,11 +69,11 @@ Partial Public Class frmEditBeobachtung
         ' after a deletion. W_HomeZentrale records keep their current value.
         Select Case Beobachtung.ID_Verweistyp
 
-            Case eVerweisTyp.B_HomeZentrale
+            Case eVerweisTyp.Jungvogel
 
                 txtFundstatusW.Value = Functions.AnzahlJungvoegelToBStatus(Beobachtung.CountNestgeschwister)
 
-            Case eVerweisTyp.W_HomeZentrale
+            Case eVerweisTyp.Altvogel
 
         End Select
 
@@ -243,22 +243,22 @@ Partial Public Class frmEditBeobachtung
         ' leaves it False.
         Select Case ID_VerweisTyp
 
-            Case eVerweisTyp.B_HomeZentrale
+            Case eVerweisTyp.Jungvogel
 
                 Select Case ID_VerweisTyp_Verweis
-                    Case eVerweisTyp.W_HomeZentrale
+                    Case eVerweisTyp.Altvogel
                         IsBeringung = False
-                    Case eVerweisTyp.B_HomeZentrale
+                    Case eVerweisTyp.Jungvogel
                         IsBeringung = True
                 End Select
 
 
-            Case eVerweisTyp.W_HomeZentrale
+            Case eVerweisTyp.Altvogel
 
                 Select Case ID_VerweisTyp_Verweis
-                    Case eVerweisTyp.W_HomeZentrale
+                    Case eVerweisTyp.Altvogel
                         IsBeringung = False
-                    Case eVerweisTyp.B_HomeZentrale
+                    Case eVerweisTyp.Jungvogel
                         IsBeringung = True
                 End Select
 
@@ -364,11 +364,11 @@ Partial Public Class frmEditBeobachtung
         ' recomputed after every addition.
         Select Case Beobachtung.ID_Verweistyp
 
-            Case eVerweisTyp.B_HomeZentrale
+            Case eVerweisTyp.Jungvogel
 
                 txtFundstatusW.Value = Functions.AnzahlJungvoegelToBStatus(Beobachtung.CountNestgeschwister)
 
-            Case eVerweisTyp.W_HomeZentrale
+            Case eVerweisTyp.Altvogel
 
         End Select
 
@@ -463,12 +463,12 @@ Partial Public Class frmEditBeobachtung
             ' The map is opened read-only in navigation mode, so the displayed location cannot be
             ' edited here.
             .AllowEdit = False
-            .MapControlModus = eMapControlModus.Navigieren
+            .MapControlModus = eMapControlModus.Fundpunktanzeige
 
-            .ClearGeometries(eGeometrieTypes.UserDefiniert)
-            .ClearGeometries(eGeometrieTypes.Zwischenweg)
-            .ClearGeometries(eGeometrieTypes.PointBeringung)
-            .ClearGeometries(eGeometrieTypes.PointWiederfund)
+            .ClearGeometries(eGeometrieTypes.UserGeometries)
+            .ClearGeometries(eGeometrieTypes.Lines)
+            .ClearGeometries(eGeometrieTypes.Points)
+            .ClearGeometries(eGeometrieTypes.Fundpunkt)
 
             If Flugstrecke Is Nothing Then
 

@@ -45,10 +45,10 @@ Partial Public Class frmEditBeobachtung
 
             ' An empty ringer GUID is normalised to the Guid.Empty string, so the empty-GUID
             ' comparison below and the list lookup both see a single form of empty.
-            If Functions.GUID_Empty(sValue) Then sValue = Guid.Empty.ToString
+            If GUID_Empty(sValue) Then sValue = Guid.Empty.ToString
             'Prüfen ob aktuelle Zentrale Heimzentrale ist. Wenn ja, 
             '=> GUID_Beobachter ermitteln, da passender Ring vorhanden sein muss, +1 wenn nicht
-            If Functions.GUID_Equal(sValue, Guid.Empty.ToString) And Beobachtung_IsNew And _Beobachtung.ID_FundTyp = eFundTyp.SChweiz Then
+            If clsGlobalFunctions.GUID_Equal(sValue, Guid.Empty.ToString) And Beobachtung_IsNew And _Beobachtung.ID_FundTyp = eFundTyp.Wiederfund Then
                 ' This branch runs only for a new Swiss find whose ringer is still the empty GUID,
                 ' so a ringer that was passed in or already stored is never replaced. If the
                 ' current central is the home central, the ringer comes from the ring's central,
@@ -58,38 +58,38 @@ Partial Public Class frmEditBeobachtung
                     'NormalFall: Aktuelle Zentrale ist Heimzentrale
                     sValue = Functions.GetGUID_BeobachterFromRing(_Beobachtung.Zentrale, _Beobachtung.Ringserie, _Beobachtung.Ringnummer)
                     ' If no ringer is linked to the ring, the value is reset to the empty GUID.
-                    If Functions.GUID_Empty(sValue) Then sValue = Guid.Empty.ToString
+                    If GUID_Empty(sValue) Then sValue = Guid.Empty.ToString
                 Else
                     'AusnahmeFall: Aktuelle Zentrale ist nicht Heimzentrale 
                     Select Case _App.Database.DBMS
-                        Case eDBMS.MSSQLServer, eDBMS.SQLite
+                        Case eDBMS.eSQLServer, eDBMS.eSQLite
                             ' SQL Server and SQLite wrap both sides in UPPER so the name matches
                             ' without regard to case, while the Access branch uses a plain LIKE.
                             ' For any other DBMS, sValue keeps the empty GUID. If no row is found,
                             ' NZ turns the null into "", and the check after the Select maps that
                             ' to the empty GUID.
                             sValue = clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Beobachter", "tblBeobachter", "UPPER(Beobachter) LIKE UPPER('Beringer, ausländischer')", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString
-                        Case eDBMS.Access
+                        Case eDBMS.eAccess
                             sValue = clsGlobalFunctions.NZ(_App.NetObjects.Access.DLookup(_App.Database.OLEDBConnection, "GUID_Beobachter", "tblBeobachter", "Beobachter LIKE 'Beringer, ausländischer'", _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True), "").ToString
                     End Select
                     ' The fixed foreign-ringer lookup can come back empty or unmatched; the value
                     ' is then normalised to the empty GUID as above.
-                    If Functions.GUID_Empty(sValue) Then sValue = Guid.Empty.ToString
+                    If GUID_Empty(sValue) Then sValue = Guid.Empty.ToString
                 End If
             End If
 
             ' Both branches use the same display column and differ only in the dataset. With
             ' IsUseZentraleAsBeobachter the BirdBase ringer set is used regardless of find type.
             If IsUseZentraleAsBeobachter Then
-                e = clsComboBoxDatasets.eComboDatasetTyp.BeringerBirdBase
+                e = clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Beringer
                 sDisplayMember = "BeobachterBirdBase"
             Else
                 ' Every find type other than Swiss uses the DE ringer set.
                 Select Case Beobachtung.ID_FundTyp
-                    Case eFundTyp.SChweiz
-                        e = clsComboBoxDatasets.eComboDatasetTyp.BeringerCHBirdBase
+                    Case eFundTyp.Wiederfund
+                        e = clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Beringer
                     Case Else
-                        e = clsComboBoxDatasets.eComboDatasetTyp.BeringerDEBirdBase
+                        e = clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Beringer
                 End Select
                 sDisplayMember = "BeobachterBirdBase"
             End If
@@ -107,7 +107,7 @@ Partial Public Class frmEditBeobachtung
                 listSearchColumns.Clear()
                 listSearchColumns.Add(sDisplayMember)
                 With txtBeringer
-                    .Type = FilterTextBox.eType.FilterData
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = ParentForm
                     ' The ringer list is searched on the same column it displays, and this column
                     ' is the one named by sDisplayMember.
@@ -139,8 +139,8 @@ Partial Public Class frmEditBeobachtung
             ' back to False, so the lock stays for later calls on the same form.
             If Not Beobachtung_IsNew Then
                 Select Case Beobachtung.ID_FundTyp
-                    Case eFundTyp.SChweiz
-                        If Not Functions.GUID_Empty(sValue) Then
+                    Case eFundTyp.Wiederfund
+                        If Not GUID_Empty(sValue) Then
                             txtBeringer.IsReadOnly = True
                         End If
                 End Select
@@ -178,14 +178,14 @@ Partial Public Class frmEditBeobachtung
                     'BeobachterBirdBase ermitteln
                     'Code_Beringer ermitteln
                     With txtBeringer
-                        .OnlySearchColumns_Clear()
-                        .OnlySearchColumns_Add("BeobachterBirdBase")
-                        .OnlySearchColumns_Add("Code_Beringer")
+                        .OnlySearchColumns.Clear()
+                        .OnlySearchColumns.Add("BeobachterBirdBase")
+                        .OnlySearchColumns.Add("Code_Beringer")
                         .SearchInText = False
                     End With
                 Else
                     With txtBeringer
-                        .OnlySearchColumns_Clear()
+                        .OnlySearchColumns.Clear()
                         .SearchInText = True
                     End With
                 End If
@@ -200,28 +200,28 @@ Partial Public Class frmEditBeobachtung
             If sValue = "" Then sValue = Beobachtung.ID_GenauigkeitDatum
             'Bei neuem Datenstz unbekannt anbieten
             If sValue.Trim = "0" And Beobachtung_IsNew Then
-                sValue = CInt(eFuzzyDate.unknown).ToString
+                ' set aside (no eFuzzyDate in this version): sValue = CInt(eFuzzyDate.unknown).ToString
             End If
 
             ' The date accuracy, origin, ring check and tolerance lists are rebuilt when their
             ' cached dataset is missing, just like the ringer list.
-            If txtGenauigkeitDatum.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.FuzzyDates) Then
+            If txtGenauigkeitDatum.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitDatum) Then
 
                 listSearchColumns.Clear()
-                listSearchColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.FuzzyDates))
+                listSearchColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitDatum))
                 With txtGenauigkeitDatum
-                    .Type = FilterTextBox.eType.FilterData
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FuzzyDates), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.FuzzyDates), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FuzzyDates), listSearchColumns)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitDatum), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitDatum), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitDatum), listSearchColumns)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
 
-            Else : _App.NetObjects.ComboBoxDatasets.ClearValues(txtGenauigkeitDatum.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FuzzyDates)
+            Else : _App.NetObjects.ComboBoxDatasets.ClearValues(txtGenauigkeitDatum.DataTable, clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitDatum)
 
             End If
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtGenauigkeitDatum.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FuzzyDates, sValue) Then _
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtGenauigkeitDatum.DataTable, clsComboBoxDatasets.eComboDatasetTyp.FuzzyDates, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtGenauigkeitDatum.DataTable, clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitDatum, sValue) Then _
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtGenauigkeitDatum.DataTable, clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitDatum, sValue)
 
             If txtGenauigkeitDatum.MustRefresh Then txtGenauigkeitDatum.Refresh()
             txtGenauigkeitDatum.Value = sValue
@@ -248,14 +248,14 @@ Partial Public Class frmEditBeobachtung
             ' An empty origin GUID is normalised through FormatGUID_Std, while the ringer above
             ' uses the plain Guid.Empty string. The value handed to ContainsValue and AddValue is
             ' in the formatted form.
-            If Functions.GUID_Empty(sValue) Then sValue = clsGlobalFunctions.FormatGUID_Std(Guid.Empty.ToString)
+            If GUID_Empty(sValue) Then sValue = clsGlobalFunctions.FormatGUID_Std(Guid.Empty.ToString)
 
             If txtHerkunft.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Herkunft) Then
 
                 listSearchColumns.Clear()
                 listSearchColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Herkunft))
                 With txtHerkunft
-                    .Type = FilterTextBox.eType.FilterData
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Herkunft), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Herkunft), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Herkunft), listSearchColumns)
                     ' For the origin list, this True is always overridden by the False set in the
@@ -294,23 +294,23 @@ Partial Public Class frmEditBeobachtung
 
             ' The ring check field follows the same build, clear, add and set order as the other
             ' cached lists.
-            If txtVerifikationRingnummer.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.VerifikationRing) Then
+            If txtVerifikationRingnummer.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_VerifikationRing) Then
 
                 listSearchColumns.Clear()
-                listSearchColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.VerifikationRing))
+                listSearchColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_VerifikationRing))
                 With txtVerifikationRingnummer
-                    .Type = FilterTextBox.eType.FilterData
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.VerifikationRing), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.VerifikationRing), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.VerifikationRing), listSearchColumns)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_VerifikationRing), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_VerifikationRing), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_VerifikationRing), listSearchColumns)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
 
-            Else : _App.NetObjects.ComboBoxDatasets.ClearValues(txtVerifikationRingnummer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.VerifikationRing)
+            Else : _App.NetObjects.ComboBoxDatasets.ClearValues(txtVerifikationRingnummer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_VerifikationRing)
 
             End If
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtVerifikationRingnummer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.VerifikationRing, sValue) Then _
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtVerifikationRingnummer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.VerifikationRing, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtVerifikationRingnummer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_VerifikationRing, sValue) Then _
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtVerifikationRingnummer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_VerifikationRing, sValue)
 
             If txtVerifikationRingnummer.MustRefresh Then txtVerifikationRingnummer.Refresh()
             txtVerifikationRingnummer.Value = sValue
@@ -336,7 +336,7 @@ Partial Public Class frmEditBeobachtung
                 listSearchColumns.Clear()
                 listSearchColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Toleranz))
                 With txtToleranz
-                    .Type = FilterTextBox.eType.FilterData
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Toleranz), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Toleranz), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Toleranz), listSearchColumns)
                     .IsShowAllIfOnlyOneLeft = True
@@ -376,20 +376,20 @@ Partial Public Class frmEditBeobachtung
             If sValue.Trim = "" Then sValue = Beobachtung.ID_Art
             sDisplayMember = "Art_User_Display"
 
-            If txtArt.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Art_Fund) Then
+            If txtArt.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Voegel) Then
 
                 listSearchColumns.Clear()
                 listSearchColumns.Add(sDisplayMember)
                 With txtArt
-                    .Type = FilterTextBox.eType.FilterData
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = ParentForm
                     ' The list of finding species is limited to rows whose Art_Kuerzel_BirdBase is
                     ' not empty. A species without that code cannot be picked from the list,
                     ' although the record's own value is still added below.
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Art_Fund, True, 4, _
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Voegel, True, 4, _
                                                                     cID_Modul, "Art_Kuerzel_BirdBase <> ''"), _
                                                                     sDisplayMember, _
-                                                                    _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Art_Fund), _
+                                                                    _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Voegel), _
                                                                     listSearchColumns)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
@@ -404,7 +404,7 @@ Partial Public Class frmEditBeobachtung
                 ' holds it.
                 txtArt.VisibleColumns = listSearchColumns
                 _App.NetObjects.ComboBoxDatasets.ClearValues(txtArt.DataTable, _
-                                                             clsComboBoxDatasets.eComboDatasetTyp.Art_Fund)
+                                                             clsComboBoxDatasets.eComboDatasetTyp.Voegel)
 
             End If
 
@@ -412,8 +412,8 @@ Partial Public Class frmEditBeobachtung
             ' rebound. This has to happen before the value check and the Value assignment that
             ' follow.
             If Not txtArt.DisplayMember = sDisplayMember Then txtArt.DisplayMember = sDisplayMember
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtArt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Art_Fund, sValue) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtArt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Art_Fund, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtArt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Voegel, sValue) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtArt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Voegel, sValue)
             End If
 
             If txtArt.MustRefresh Then txtArt.Refresh()
@@ -443,7 +443,7 @@ Partial Public Class frmEditBeobachtung
                 listSearchColumns.Clear()
                 listSearchColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Alter))
                 With txtAlter
-                    .Type = FilterTextBox.eType.FilterData
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Alter), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Alter), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Alter), listSearchColumns)
                     .IsShowAllIfOnlyOneLeft = True
@@ -481,7 +481,7 @@ Partial Public Class frmEditBeobachtung
                 listSearchColumns.Clear()
                 listSearchColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Geschlecht))
                 With txtGeschlecht
-                    .Type = FilterTextBox.eType.FilterData
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Geschlecht), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Geschlecht), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Geschlecht), listSearchColumns)
                     .IsShowAllIfOnlyOneLeft = True
@@ -513,19 +513,19 @@ Partial Public Class frmEditBeobachtung
             If sValue = "" Then sValue = Beobachtung.ID_Art_Wirtsvogel
             sDisplayMember = "Art_User_Display"
 
-            If txtWirtsvogel.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Art_Wirt) Then
+            If txtWirtsvogel.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Voegel) Then
 
                 listSearchColumns.Clear()
                 listSearchColumns.Add(sDisplayMember)
                 With txtWirtsvogel
-                    .Type = FilterTextBox.eType.FilterData
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = ParentForm
                     ' The list of host species leaves out every row whose ID_Art is 9999991 or
                     ' higher.
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Art_Wirt, True, 4, _
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Voegel, True, 4, _
                                                                           cID_Modul, "ID_Art < 9999991"), _
                                                                           sDisplayMember, _
-                                                                          _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Art_Wirt), _
+                                                                          _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Voegel), _
                                                                           listSearchColumns)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
@@ -536,13 +536,13 @@ Partial Public Class frmEditBeobachtung
                 listSearchColumns.Add(sDisplayMember)
                 txtWirtsvogel.VisibleColumns = listSearchColumns
                 _App.NetObjects.ComboBoxDatasets.ClearValues(txtWirtsvogel.DataTable, _
-                                                             clsComboBoxDatasets.eComboDatasetTyp.Art_Wirt)
+                                                             clsComboBoxDatasets.eComboDatasetTyp.Voegel)
 
             End If
 
             If Not txtWirtsvogel.DisplayMember = sDisplayMember Then txtWirtsvogel.DisplayMember = sDisplayMember
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtWirtsvogel.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Art_Wirt, sValue) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtWirtsvogel.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Art_Wirt, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtWirtsvogel.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Voegel, sValue) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtWirtsvogel.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Voegel, sValue)
             End If
 
             If txtWirtsvogel.MustRefresh Then txtWirtsvogel.Refresh()
@@ -569,20 +569,20 @@ Partial Public Class frmEditBeobachtung
             If txtBrutstatusW.DataTable Is Nothing Then
 
                 listSearchColumns.Clear()
-                listSearchColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Brutstatus_2))
+                listSearchColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_BStatus_2))
                 With txtBrutstatusW
-                    .Type = FilterTextBox.eType.FilterData
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Brutstatus_2), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Brutstatus_2), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Brutstatus_2), listSearchColumns)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_BStatus_2), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_BStatus_2), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_BStatus_2), listSearchColumns)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
 
-            Else : _App.NetObjects.ComboBoxDatasets.ClearValues(txtBrutstatusW.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Brutstatus_2)
+            Else : _App.NetObjects.ComboBoxDatasets.ClearValues(txtBrutstatusW.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_BStatus_2)
 
             End If
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBrutstatusW.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Brutstatus_2, sValue) Then _
-                 _App.NetObjects.ComboBoxDatasets.AddValue(txtBrutstatusW.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Brutstatus_2, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBrutstatusW.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_BStatus_2, sValue) Then _
+                 _App.NetObjects.ComboBoxDatasets.AddValue(txtBrutstatusW.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_BStatus_2, sValue)
 
             If txtBrutstatusW.MustRefresh Then txtBrutstatusW.Refresh()
             txtBrutstatusW.Value = sValue
@@ -599,14 +599,14 @@ Partial Public Class frmEditBeobachtung
                 ' search off. Otherwise the limit is cleared and text search is on.
                 If _App.Optionen.BirdBaseSettings.IsUseBirdBaseMode_BStatus_2 Then
                     With txtBrutstatusW
-                        .OnlySearchColumns_Clear()
-                        .OnlySearchColumns_Add("Euring")
-                        .OnlySearchColumns_Add("BirdBase")
+                        .OnlySearchColumns.Clear()
+                        .OnlySearchColumns.Add("Euring")
+                        .OnlySearchColumns.Add("BirdBase")
                         .SearchInText = False
                     End With
                 Else
                     With txtBrutstatusW
-                        .OnlySearchColumns_Clear()
+                        .OnlySearchColumns.Clear()
                         .SearchInText = True
                     End With
                 End If
@@ -622,20 +622,20 @@ Partial Public Class frmEditBeobachtung
             If txtFundstatusW.DataTable Is Nothing Then
 
                 listSearchColumns.Clear()
-                listSearchColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Fundstatus))
+                listSearchColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Fundstatus))
                 With txtFundstatusW
-                    .Type = FilterTextBox.eType.FilterData
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Fundstatus), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Fundstatus), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Fundstatus), listSearchColumns)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Fundstatus), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Fundstatus), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Fundstatus), listSearchColumns)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
 
-            Else : _App.NetObjects.ComboBoxDatasets.ClearValues(txtFundstatusW.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Fundstatus)
+            Else : _App.NetObjects.ComboBoxDatasets.ClearValues(txtFundstatusW.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Fundstatus)
 
             End If
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtFundstatusW.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Fundstatus, sValue) Then _
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtFundstatusW.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Fundstatus, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtFundstatusW.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Fundstatus, sValue) Then _
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtFundstatusW.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Fundstatus, sValue)
 
             If txtFundstatusW.MustRefresh Then txtFundstatusW.Refresh()
             txtFundstatusW.Value = sValue
@@ -659,20 +659,20 @@ Partial Public Class frmEditBeobachtung
             If txtFundzustandW.DataTable Is Nothing Then
 
                 listSearchColumns.Clear()
-                listSearchColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Fundzustand))
+                listSearchColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Fundzustand))
                 With txtFundzustandW
-                    .Type = FilterTextBox.eType.FilterData
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Fundzustand), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Fundzustand), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Fundzustand), listSearchColumns)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Fundzustand), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Fundzustand), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Fundzustand), listSearchColumns)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
 
-            Else : _App.NetObjects.ComboBoxDatasets.ClearValues(txtFundzustandW.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Fundzustand)
+            Else : _App.NetObjects.ComboBoxDatasets.ClearValues(txtFundzustandW.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Fundzustand)
 
             End If
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtFundzustandW.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Fundzustand, sValue) Then _
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtFundzustandW.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Fundzustand, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtFundzustandW.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Fundzustand, sValue) Then _
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtFundzustandW.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Fundzustand, sValue)
 
             If txtFundzustandW.MustRefresh Then txtFundzustandW.Refresh()
             txtFundzustandW.Value = sValue
@@ -696,20 +696,20 @@ Partial Public Class frmEditBeobachtung
             If txtFundursacheW.DataTable Is Nothing Then
 
                 listSearchColumns.Clear()
-                listSearchColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Fundursache))
+                listSearchColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Fundursache))
                 With txtFundursacheW
-                    .Type = FilterTextBox.eType.FilterData
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Fundursache), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Fundursache), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Fundursache), listSearchColumns)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Fundursache), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Fundursache), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Fundursache), listSearchColumns)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
 
-            Else : _App.NetObjects.ComboBoxDatasets.ClearValues(txtFundursacheW.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Fundursache)
+            Else : _App.NetObjects.ComboBoxDatasets.ClearValues(txtFundursacheW.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Fundursache)
 
             End If
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtFundursacheW.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Fundursache, sValue) Then _
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtFundursacheW.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Fundursache, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtFundursacheW.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Fundursache, sValue) Then _
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtFundursacheW.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Fundursache, sValue)
 
             If txtFundursacheW.MustRefresh Then txtFundursacheW.Refresh()
             txtFundursacheW.Value = sValue
@@ -737,7 +737,7 @@ Partial Public Class frmEditBeobachtung
                 listSearchColumns.Clear()
                 listSearchColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Qualitaet))
                 With txtQualitaetW
-                    .Type = FilterTextBox.eType.FilterData
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Qualitaet), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Qualitaet), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Qualitaet), listSearchColumns)
                     .IsShowAllIfOnlyOneLeft = True
@@ -775,20 +775,20 @@ Partial Public Class frmEditBeobachtung
             If txtBStatus1B.DataTable Is Nothing Then
 
                 listSearchColumns.Clear()
-                listSearchColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Brutstatus_1))
+                listSearchColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_BStatus_1))
                 With txtBStatus1B
-                    .Type = FilterTextBox.eType.FilterData
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Brutstatus_1), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Brutstatus_1), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Brutstatus_1), listSearchColumns)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_BStatus_1), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_BStatus_1), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_BStatus_1), listSearchColumns)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
 
-            Else : _App.NetObjects.ComboBoxDatasets.ClearValues(txtBStatus1B.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Brutstatus_1)
+            Else : _App.NetObjects.ComboBoxDatasets.ClearValues(txtBStatus1B.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_BStatus_1)
 
             End If
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBStatus1B.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Brutstatus_1, sValue) Then _
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtBStatus1B.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Brutstatus_1, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBStatus1B.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_BStatus_1, sValue) Then _
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtBStatus1B.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_BStatus_1, sValue)
 
             If txtBStatus1B.MustRefresh Then txtBStatus1B.Refresh()
             txtBStatus1B.Value = sValue
@@ -816,20 +816,20 @@ Partial Public Class frmEditBeobachtung
             If txtBrutstatusB.DataTable Is Nothing Then
 
                 listSearchColumns.Clear()
-                listSearchColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Brutstatus_2))
+                listSearchColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_BStatus_2))
                 With txtBrutstatusB
-                    .Type = FilterTextBox.eType.FilterData
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Brutstatus_2), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Brutstatus_2), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Brutstatus_2), listSearchColumns)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_BStatus_2), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_BStatus_2), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_BStatus_2), listSearchColumns)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
 
-            Else : _App.NetObjects.ComboBoxDatasets.ClearValues(txtBrutstatusB.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Brutstatus_2)
+            Else : _App.NetObjects.ComboBoxDatasets.ClearValues(txtBrutstatusB.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_BStatus_2)
 
             End If
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBrutstatusB.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Brutstatus_2, sValue) Then _
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtBrutstatusB.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Brutstatus_2, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBrutstatusB.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_BStatus_2, sValue) Then _
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtBrutstatusB.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_BStatus_2, sValue)
 
             If txtBrutstatusB.MustRefresh Then txtBrutstatusB.Refresh()
             txtBrutstatusB.Value = sValue
@@ -846,15 +846,15 @@ Partial Public Class frmEditBeobachtung
                 ' field searches only Euring and BirdBase.
                 If _App.Optionen.BirdBaseSettings.IsUseBirdBaseMode_BStatus_2 Then
                     With txtBrutstatusB
-                        .OnlySearchColumns_Clear()
-                        .OnlySearchColumns_Add("Euring")
-                        .OnlySearchColumns_Add("BirdBase")
-                        .OnlySearchColumns_Add("ItemValue")
+                        .OnlySearchColumns.Clear()
+                        .OnlySearchColumns.Add("Euring")
+                        .OnlySearchColumns.Add("BirdBase")
+                        .OnlySearchColumns.Add("ItemValue")
                         .SearchInText = False
                     End With
                 Else
                     With txtBrutstatusB
-                        .OnlySearchColumns_Clear()
+                        .OnlySearchColumns.Clear()
                         .SearchInText = True
                     End With
                 End If
@@ -872,20 +872,20 @@ Partial Public Class frmEditBeobachtung
             If txtBStatus3B.DataTable Is Nothing Then
 
                 listSearchColumns.Clear()
-                listSearchColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Brutstatus_3))
+                listSearchColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_BStatus_3))
                 With txtBStatus3B
-                    .Type = FilterTextBox.eType.FilterData
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Brutstatus_3), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Brutstatus_3), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Brutstatus_3), listSearchColumns)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_BStatus_3), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_BStatus_3), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_BStatus_3), listSearchColumns)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
 
-            Else : _App.NetObjects.ComboBoxDatasets.ClearValues(txtBStatus3B.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Brutstatus_3)
+            Else : _App.NetObjects.ComboBoxDatasets.ClearValues(txtBStatus3B.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_BStatus_3)
 
             End If
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBStatus3B.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Brutstatus_3, sValue) Then _
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtBStatus3B.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Brutstatus_3, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBStatus3B.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_BStatus_3, sValue) Then _
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtBStatus3B.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_BStatus_3, sValue)
 
             If txtBStatus3B.MustRefresh Then txtBStatus3B.Refresh()
             txtBStatus3B.Value = sValue
@@ -909,20 +909,20 @@ Partial Public Class frmEditBeobachtung
             If txtBStatus4B.DataTable Is Nothing Then
 
                 listSearchColumns.Clear()
-                listSearchColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Brutstatus_4))
+                listSearchColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_BStatus_4))
                 With txtBStatus4B
-                    .Type = FilterTextBox.eType.FilterData
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Brutstatus_4), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Brutstatus_4), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Brutstatus_4), listSearchColumns)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_BStatus_4), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_BStatus_4), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_BStatus_4), listSearchColumns)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
 
-            Else : _App.NetObjects.ComboBoxDatasets.ClearValues(txtBStatus4B.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Brutstatus_4)
+            Else : _App.NetObjects.ComboBoxDatasets.ClearValues(txtBStatus4B.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_BStatus_4)
 
             End If
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBStatus4B.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Brutstatus_4, sValue) Then _
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtBStatus4B.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Brutstatus_4, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBStatus4B.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_BStatus_4, sValue) Then _
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtBStatus4B.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_BStatus_4, sValue)
 
             If txtBStatus4B.MustRefresh Then txtBStatus4B.Refresh()
             txtBStatus4B.Value = sValue
@@ -948,7 +948,7 @@ Partial Public Class frmEditBeobachtung
                 listSearchColumns.Clear()
                 listSearchColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Qualitaet))
                 With txtQualitaetB
-                    .Type = FilterTextBox.eType.FilterData
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Qualitaet), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Qualitaet), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Qualitaet), listSearchColumns)
                     .IsShowAllIfOnlyOneLeft = True
@@ -985,20 +985,20 @@ Partial Public Class frmEditBeobachtung
             If txtSonderkennzeichenArt.DataTable Is Nothing Then
 
                 listSearchColumns.Clear()
-                listSearchColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.SonderkennzeichenArt))
+                listSearchColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_ArtSonderkennteichen))
                 With txtSonderkennzeichenArt
-                    .Type = FilterTextBox.eType.FilterData
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.SonderkennzeichenArt), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.SonderkennzeichenArt), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.SonderkennzeichenArt), listSearchColumns)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_ArtSonderkennteichen), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_ArtSonderkennteichen), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_ArtSonderkennteichen), listSearchColumns)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
 
-            Else : _App.NetObjects.ComboBoxDatasets.ClearValues(txtSonderkennzeichenArt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.SonderkennzeichenArt)
+            Else : _App.NetObjects.ComboBoxDatasets.ClearValues(txtSonderkennzeichenArt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_ArtSonderkennteichen)
 
             End If
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtSonderkennzeichenArt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.SonderkennzeichenArt, sValue) Then _
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtSonderkennzeichenArt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.SonderkennzeichenArt, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtSonderkennzeichenArt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_ArtSonderkennteichen, sValue) Then _
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtSonderkennzeichenArt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_ArtSonderkennteichen, sValue)
 
             If txtSonderkennzeichenArt.MustRefresh Then txtSonderkennzeichenArt.Refresh()
             txtSonderkennzeichenArt.Value = sValue
@@ -1022,20 +1022,20 @@ Partial Public Class frmEditBeobachtung
             If txtSonderkennzeichenInhalt.DataTable Is Nothing Then
 
                 listSearchColumns.Clear()
-                listSearchColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.SonderkennzeichenInhalt))
+                listSearchColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_InhaltSonderkennteichen))
                 With txtSonderkennzeichenInhalt
-                    .Type = FilterTextBox.eType.FilterData
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.SonderkennzeichenInhalt), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.SonderkennzeichenInhalt), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.SonderkennzeichenInhalt), listSearchColumns)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_InhaltSonderkennteichen), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_InhaltSonderkennteichen), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_InhaltSonderkennteichen), listSearchColumns)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
 
-            Else : _App.NetObjects.ComboBoxDatasets.ClearValues(txtSonderkennzeichenInhalt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.SonderkennzeichenInhalt)
+            Else : _App.NetObjects.ComboBoxDatasets.ClearValues(txtSonderkennzeichenInhalt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_InhaltSonderkennteichen)
 
             End If
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtSonderkennzeichenInhalt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.SonderkennzeichenInhalt, sValue) Then _
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtSonderkennzeichenInhalt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.SonderkennzeichenInhalt, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtSonderkennzeichenInhalt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_InhaltSonderkennteichen, sValue) Then _
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtSonderkennzeichenInhalt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_InhaltSonderkennteichen, sValue)
 
             If txtSonderkennzeichenInhalt.MustRefresh Then txtSonderkennzeichenInhalt.Refresh()
             txtSonderkennzeichenInhalt.Value = sValue
@@ -1061,20 +1061,20 @@ Partial Public Class frmEditBeobachtung
             If txtBearbeitungsstatus.DataTable Is Nothing Then
 
                 listSearchColumns.Clear()
-                listSearchColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Bearbeitungsstatus))
+                listSearchColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Bearbeitungsstatus))
                 With txtBearbeitungsstatus
-                    .Type = FilterTextBox.eType.FilterData
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Bearbeitungsstatus), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Bearbeitungsstatus), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Bearbeitungsstatus), listSearchColumns)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Bearbeitungsstatus), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Bearbeitungsstatus), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Bearbeitungsstatus), listSearchColumns)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
 
-            Else : _App.NetObjects.ComboBoxDatasets.ClearValues(txtBearbeitungsstatus.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Bearbeitungsstatus)
+            Else : _App.NetObjects.ComboBoxDatasets.ClearValues(txtBearbeitungsstatus.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Bearbeitungsstatus)
 
             End If
 
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBearbeitungsstatus.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Bearbeitungsstatus, sValue) Then _
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtBearbeitungsstatus.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Bearbeitungsstatus, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBearbeitungsstatus.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Bearbeitungsstatus, sValue) Then _
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtBearbeitungsstatus.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Bearbeitungsstatus, sValue)
 
             If txtBearbeitungsstatus.MustRefresh Then txtBearbeitungsstatus.Refresh()
             txtBearbeitungsstatus.Value = sValue

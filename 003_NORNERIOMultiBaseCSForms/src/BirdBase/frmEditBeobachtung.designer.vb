@@ -275,7 +275,7 @@ Partial Class frmEditBeobachtung
         Me.GridGroupingControlAlias.ColumnMinWidth = 100
         Me.GridGroupingControlAlias.Dock = System.Windows.Forms.DockStyle.Fill
         Me.GridGroupingControlAlias.ExcludeColumns = CType(resources.GetObject("GridGroupingControlAlias.ExcludeColumns"), System.Collections.Generic.List(Of String))
-        Me.GridGroupingControlAlias.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.FilterOnEnter
+        Me.GridGroupingControlAlias.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.Simple
         Me.GridGroupingControlAlias.HeaderTextColor = System.Drawing.Color.Black
         Me.GridGroupingControlAlias.InternContextmenuOnHeaders_Enabled = False
         Me.GridGroupingControlAlias.InternContextmenuOnHeaders_ShowColumnSchema = False
@@ -296,7 +296,7 @@ Partial Class frmEditBeobachtung
         Me.GridGroupingControlAlias.IsUseGridLines = False
         Me.GridGroupingControlAlias.IsUseInternColumnRemove = False
         Me.GridGroupingControlAlias.IsUseInternColumnSelection = False
-        Me.GridGroupingControlAlias.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.Medium
+        Me.GridGroupingControlAlias.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.[Default]
         Me.GridGroupingControlAlias.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.Medium
         Me.GridGroupingControlAlias.Location = New System.Drawing.Point(0, 0)
         Me.GridGroupingControlAlias.MaxRowsFilterBar = 50000
@@ -306,7 +306,7 @@ Partial Class frmEditBeobachtung
         Me.GridGroupingControlAlias.RegistryType = ""
         Me.GridGroupingControlAlias.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(221, Byte), Integer), CType(CType(252, Byte), Integer))
         Me.GridGroupingControlAlias.SelectionTextColor = System.Drawing.Color.Black
-        Me.GridGroupingControlAlias.ShowCurrentCellBorderBehavior = Syncfusion.Windows.Forms.Grid.GridShowCurrentCellBorder.HideSelect
+        Me.GridGroupingControlAlias.ShowCurrentCellBorderBehavior = Syncfusion.Windows.Forms.Grid.GridShowCurrentCellBorder.HideAlways
         Me.GridGroupingControlAlias.Size = New System.Drawing.Size(343, 231)
         Me.GridGroupingControlAlias.StandardColumns = CType(resources.GetObject("GridGroupingControlAlias.StandardColumns"), System.Collections.Generic.List(Of String))
         Me.GridGroupingControlAlias.TabIndex = 0
@@ -403,12 +403,12 @@ Partial Class frmEditBeobachtung
         Me.txtOrt.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtOrt.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtOrt.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtOrt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtOrt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtOrt.ButtonImageUser = Nothing
         Me.txtOrt.ButtonTabStop = False
         Me.txtOrt.ButtonToolTip = "Ort auswählen..."
         Me.txtOrt.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtOrt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Automatic
+        Me.txtOrt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
         Me.txtOrt.ContextMenuInt = Nothing
         Me.txtOrt.DisplayMember = ""
         Me.txtOrt.DisplayText = ""
@@ -456,7 +456,7 @@ Partial Class frmEditBeobachtung
         Me.txtOrt.TextColor = System.Drawing.Color.Black
         Me.txtOrt.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtOrt.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtOrt.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textfeld
+        Me.txtOrt.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtOrt.Value = ""
         Me.txtOrt.ValueMember = ""
         '
@@ -471,7 +471,7 @@ Partial Class frmEditBeobachtung
         Me.txtToleranz.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtToleranz.DataFilter = ""
         Me.txtToleranz.DataTable = Nothing
-        Me.txtToleranz.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.LeseModus
+        Me.txtToleranz.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtToleranz.DisplayMember = ""
         Me.txtToleranz.ExcludeSearchColumns = CType(resources.GetObject("txtToleranz.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtToleranz.InfoText = ""
@@ -534,12 +534,12 @@ Partial Class frmEditBeobachtung
         Me.txtOrtsbezeichnung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtOrtsbezeichnung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtOrtsbezeichnung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtOrtsbezeichnung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtOrtsbezeichnung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtOrtsbezeichnung.ButtonImageUser = Nothing
         Me.txtOrtsbezeichnung.ButtonTabStop = False
         Me.txtOrtsbezeichnung.ButtonToolTip = "Abweichende Koordinate erfassen"
         Me.txtOrtsbezeichnung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtOrtsbezeichnung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Automatic
+        Me.txtOrtsbezeichnung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
         Me.txtOrtsbezeichnung.ContextMenuInt = Nothing
         Me.txtOrtsbezeichnung.DisplayMember = ""
         Me.txtOrtsbezeichnung.DisplayText = ""
@@ -587,7 +587,7 @@ Partial Class frmEditBeobachtung
         Me.txtOrtsbezeichnung.TextColor = System.Drawing.Color.Black
         Me.txtOrtsbezeichnung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtOrtsbezeichnung.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtOrtsbezeichnung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textfeld
+        Me.txtOrtsbezeichnung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtOrtsbezeichnung.Value = ""
         Me.txtOrtsbezeichnung.ValueMember = ""
         '
@@ -601,12 +601,12 @@ Partial Class frmEditBeobachtung
         Me.txtKoordinaten.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtKoordinaten.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtKoordinaten.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtKoordinaten.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtKoordinaten.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtKoordinaten.ButtonImageUser = Nothing
         Me.txtKoordinaten.ButtonTabStop = False
         Me.txtKoordinaten.ButtonToolTip = "Abweichende Koordinate erfassen"
         Me.txtKoordinaten.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtKoordinaten.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Automatic
+        Me.txtKoordinaten.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
         Me.txtKoordinaten.ContextMenuInt = Nothing
         Me.txtKoordinaten.DisplayMember = ""
         Me.txtKoordinaten.DisplayText = ""
@@ -654,7 +654,7 @@ Partial Class frmEditBeobachtung
         Me.txtKoordinaten.TextColor = System.Drawing.Color.Black
         Me.txtKoordinaten.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtKoordinaten.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtKoordinaten.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textfeld
+        Me.txtKoordinaten.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtKoordinaten.Value = ""
         Me.txtKoordinaten.ValueMember = ""
         '
@@ -668,12 +668,12 @@ Partial Class frmEditBeobachtung
         Me.txtRichtungskorrektur.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtRichtungskorrektur.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtRichtungskorrektur.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtRichtungskorrektur.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtRichtungskorrektur.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtRichtungskorrektur.ButtonImageUser = Nothing
         Me.txtRichtungskorrektur.ButtonTabStop = False
         Me.txtRichtungskorrektur.ButtonToolTip = "Richtungskorrektur erfassen"
         Me.txtRichtungskorrektur.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtRichtungskorrektur.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Automatic
+        Me.txtRichtungskorrektur.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
         Me.txtRichtungskorrektur.ContextMenuInt = Nothing
         Me.txtRichtungskorrektur.DisplayMember = ""
         Me.txtRichtungskorrektur.DisplayText = ""
@@ -721,7 +721,7 @@ Partial Class frmEditBeobachtung
         Me.txtRichtungskorrektur.TextColor = System.Drawing.Color.Black
         Me.txtRichtungskorrektur.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtRichtungskorrektur.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtRichtungskorrektur.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textfeld
+        Me.txtRichtungskorrektur.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtRichtungskorrektur.Value = ""
         Me.txtRichtungskorrektur.ValueMember = ""
         '
@@ -799,7 +799,7 @@ Partial Class frmEditBeobachtung
         Me.txtVerifikationRingnummer.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtVerifikationRingnummer.DataFilter = ""
         Me.txtVerifikationRingnummer.DataTable = Nothing
-        Me.txtVerifikationRingnummer.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.LeseModus
+        Me.txtVerifikationRingnummer.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtVerifikationRingnummer.DisplayMember = ""
         Me.txtVerifikationRingnummer.ExcludeSearchColumns = CType(resources.GetObject("txtVerifikationRingnummer.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtVerifikationRingnummer.InfoText = ""

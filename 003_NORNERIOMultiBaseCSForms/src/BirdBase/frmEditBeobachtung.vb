@@ -51,6 +51,8 @@ Partial Public Class frmEditBeobachtung
     ''' Fields declared with Dim at class level are Private, the same as the Private fields above.
     ''' </summary>
     Dim _Beobachtung As BaseClasses.clsBirdBaseBeobachtung
+    Dim _Beringung As BaseClasses.clsBirdBaseBeobachtung
+    Dim _IsWriteProtected As Boolean
 
     ''' <summary>
     ''' The point coordinates are Double, whereas the vector values are Integer and so hold only
@@ -66,7 +68,7 @@ Partial Public Class frmEditBeobachtung
 #Region "Kontextmenüs"
 
     'Kontextmenü Beringungsdatum
-    Private WithEvents _ContextMenu_Beringungsdatum As ContextMenuStrip
+    Private WithEvents _ContextMenu_Beringungsdatum As New ContextMenuStrip
     ''' <summary>
     ''' Menu item IDs use one block per context menu: 1000xx for the date menu, 2000xx general,
     ''' 7000xx place, 4000xx alias, 5000xx nest-link add, 6000xx nest-link select, 9000xx nest-link
@@ -79,7 +81,7 @@ Partial Public Class frmEditBeobachtung
     Private Const cMenu_Datum_Jetzt = 100003
 
     'Kontextmenü Allgemein
-    Private WithEvents _ContextMenu_Allgemein As ContextMenuStrip
+    Private WithEvents _ContextMenu_Allgemein As New ContextMenuStrip
     Private Const cMenu_Allgemein_Copy_Aktenzeichen = 200001
     Private Const cMenu_Allgemein_Copy_GUID_Daten = 200002
     Private Const cMenu_Allgemein_Copy = 200003
@@ -87,12 +89,12 @@ Partial Public Class frmEditBeobachtung
     Private Const cMenu_Allgemein_ResetCmoboBoxen = 200005
 
     'Kontextmenü Ort
-    Private WithEvents _ContextMenu_Ort As ContextMenuStrip
+    Private WithEvents _ContextMenu_Ort As New ContextMenuStrip
     Private Const cMenu_Ort_CreateOrt_Referenz = 700001
     Private Const cMenu_Ort_CreateOrt_Fundort = 700003
 
     'Kontextmenü AddAlias
-    Private WithEvents _ContextMenu_AddAlias As ContextMenuStrip
+    Private WithEvents _ContextMenu_AddAlias As New ContextMenuStrip
     ''' <summary>
     ''' Unlike the nest-link menus, the alias IDs do not alternate. 400001 to 400003 are the Home
     ''' variants and 400004 to 400006 the NotHome variants, both in the order Umberingung,
@@ -106,13 +108,13 @@ Partial Public Class frmEditBeobachtung
     Private Const cMenu_AddAlias_Ringablesung_NotHome = 400006
 
     'Kontextmenü AddNestverweis
-    Private WithEvents _ContextMenu_AddNestverweis As ContextMenuStrip
+    Private WithEvents _ContextMenu_AddNestverweis As New ContextMenuStrip
 
     'Kontextmenü SelectNestverweis
-    Private WithEvents _ContextMenu_SelectNestverweis As ContextMenuStrip
+    Private WithEvents _ContextMenu_SelectNestverweis As New ContextMenuStrip
 
     'Kontextmenü AddNestverweisInfo
-    Private WithEvents _ContextMenu_AddNestverweisInfo As ContextMenuStrip
+    Private WithEvents _ContextMenu_AddNestverweisInfo As New ContextMenuStrip
     ''' <summary>
     ''' These mirror the AddNestverweis IDs one to one. They have the same last digits, with only
     ''' the leading 5 replaced by 9, so each relation and each Home/NotHome choice has a counterpart
@@ -129,7 +131,7 @@ Partial Public Class frmEditBeobachtung
 
 
     'Kontextmenü Nestverweis
-    Private WithEvents _ContextMenu_Nestverweis As ContextMenuStrip
+    Private WithEvents _ContextMenu_Nestverweis As New ContextMenuStrip
     Private Const cMenu_Nestverweise_SetGeschlecht = 800001
     Private Const cMenu_Nestverweise_SetAlter = 800002
     Private Const cMenu_Nestverweise_SetFundtyp = 800003

@@ -195,11 +195,11 @@ Partial Class frmEditReferenzort
 		Me.txtOrtsbezeichnung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
 		Me.txtOrtsbezeichnung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
 		Me.txtOrtsbezeichnung.BackGroundColor = System.Drawing.Color.Empty
-		Me.txtOrtsbezeichnung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Default_Ersetzen
+		Me.txtOrtsbezeichnung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
 		Me.txtOrtsbezeichnung.ButtonTabStop = False
 		Me.txtOrtsbezeichnung.ButtonToolTip = "Abweichende Koordinate erfassen"
 		Me.txtOrtsbezeichnung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-		Me.txtOrtsbezeichnung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Text
+		Me.txtOrtsbezeichnung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
 		Me.txtOrtsbezeichnung.ContextMenuInt = Nothing
 		Me.txtOrtsbezeichnung.DisplayMember = ""
 		Me.txtOrtsbezeichnung.DisplayText = ""
@@ -236,7 +236,7 @@ Partial Class frmEditReferenzort
 		Me.txtOrtsbezeichnung.TextBackColor = System.Drawing.SystemColors.Window
 		Me.txtOrtsbezeichnung.TextColor = System.Drawing.Color.Black
 		Me.txtOrtsbezeichnung.TextReadOnlyColor = System.Drawing.Color.Black
-		Me.txtOrtsbezeichnung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+		Me.txtOrtsbezeichnung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
 		Me.txtOrtsbezeichnung.Value = ""
 		Me.txtOrtsbezeichnung.ValueMember = ""
 		'
@@ -248,11 +248,11 @@ Partial Class frmEditReferenzort
 		Me.txtReferenzort.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
 		Me.txtReferenzort.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
 		Me.txtReferenzort.BackGroundColor = System.Drawing.Color.Empty
-		Me.txtReferenzort.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Default_Ersetzen
+		Me.txtReferenzort.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
 		Me.txtReferenzort.ButtonTabStop = False
 		Me.txtReferenzort.ButtonToolTip = "Abweichende Koordinate erfassen"
 		Me.txtReferenzort.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-		Me.txtReferenzort.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Text
+		Me.txtReferenzort.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
 		Me.txtReferenzort.ContextMenuInt = Nothing
 		Me.txtReferenzort.DisplayMember = ""
 		Me.txtReferenzort.DisplayText = ""
@@ -289,7 +289,7 @@ Partial Class frmEditReferenzort
 		Me.txtReferenzort.TextBackColor = System.Drawing.SystemColors.Window
 		Me.txtReferenzort.TextColor = System.Drawing.Color.Black
 		Me.txtReferenzort.TextReadOnlyColor = System.Drawing.Color.Black
-		Me.txtReferenzort.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+		Me.txtReferenzort.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
 		Me.txtReferenzort.Value = ""
 		Me.txtReferenzort.ValueMember = ""
 		'
@@ -337,7 +337,7 @@ Partial Class frmEditReferenzort
 		Me.txtToleranz.TextActiveBackColor = System.Drawing.Color.White
 		Me.txtToleranz.TextBackColor = System.Drawing.Color.White
 		Me.txtToleranz.Ticks = CType(0, Long)
-		Me.txtToleranz.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Text
+		Me.txtToleranz.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Entry
 		Me.txtToleranz.Value = ""
 		Me.txtToleranz.ValueMember = ""
 		Me.txtToleranz.VisibleColumns = CType(resources.GetObject("txtToleranz.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -350,11 +350,11 @@ Partial Class frmEditReferenzort
 		Me.txtKoordinaten.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
 		Me.txtKoordinaten.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
 		Me.txtKoordinaten.BackGroundColor = System.Drawing.Color.Empty
-		Me.txtKoordinaten.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Default_Ersetzen
+		Me.txtKoordinaten.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
 		Me.txtKoordinaten.ButtonTabStop = False
 		Me.txtKoordinaten.ButtonToolTip = "Abweichende Koordinate erfassen"
 		Me.txtKoordinaten.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-		Me.txtKoordinaten.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Text
+		Me.txtKoordinaten.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
 		Me.txtKoordinaten.ContextMenuInt = Nothing
 		Me.txtKoordinaten.DisplayMember = ""
 		Me.txtKoordinaten.DisplayText = ""
@@ -392,7 +392,7 @@ Partial Class frmEditReferenzort
 		Me.txtKoordinaten.TextBackColor = System.Drawing.SystemColors.Window
 		Me.txtKoordinaten.TextColor = System.Drawing.Color.Black
 		Me.txtKoordinaten.TextReadOnlyColor = System.Drawing.Color.Black
-		Me.txtKoordinaten.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+		Me.txtKoordinaten.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
 		Me.txtKoordinaten.Value = ""
 		Me.txtKoordinaten.ValueMember = ""
 		'
@@ -404,11 +404,11 @@ Partial Class frmEditReferenzort
 		Me.txtRichtungskorrektur.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
 		Me.txtRichtungskorrektur.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
 		Me.txtRichtungskorrektur.BackGroundColor = System.Drawing.Color.Empty
-		Me.txtRichtungskorrektur.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Default_Ersetzen
+		Me.txtRichtungskorrektur.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
 		Me.txtRichtungskorrektur.ButtonTabStop = False
 		Me.txtRichtungskorrektur.ButtonToolTip = "Richtungskorrektur erfassen"
 		Me.txtRichtungskorrektur.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-		Me.txtRichtungskorrektur.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Text
+		Me.txtRichtungskorrektur.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
 		Me.txtRichtungskorrektur.ContextMenuInt = Nothing
 		Me.txtRichtungskorrektur.DisplayMember = ""
 		Me.txtRichtungskorrektur.DisplayText = ""
@@ -446,7 +446,7 @@ Partial Class frmEditReferenzort
 		Me.txtRichtungskorrektur.TextBackColor = System.Drawing.SystemColors.Window
 		Me.txtRichtungskorrektur.TextColor = System.Drawing.Color.Black
 		Me.txtRichtungskorrektur.TextReadOnlyColor = System.Drawing.Color.Black
-		Me.txtRichtungskorrektur.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+		Me.txtRichtungskorrektur.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
 		Me.txtRichtungskorrektur.Value = ""
 		Me.txtRichtungskorrektur.ValueMember = ""
 		'

@@ -89,11 +89,11 @@ Public Class frmEditReferenzort
 			' The search form is shared through _App.Objects. The filters below are reapplied on
 			' every access because another caller may have changed them.
 			If _frmSearchOrte Is Nothing Then
-				If Not (_App.Objects.Exists(clsApplication_Objects.eObjects.frmSearchOrte)) Then
+				If Not (_App.Objects.Exists(clsApplication_Objects.eObjects.SearchOrt)) Then
 					frm = New frmSearchOrte(_App, "", "")
-					_App.Objects.AddObject(clsApplication_Objects.eObjects.frmSearchOrte, frm)
+					_App.Objects.AddObject(clsApplication_Objects.eObjects.SearchOrt, frm)
 				End If
-				_frmSearchOrte = CType(_App.Objects.GetObject(clsApplication_Objects.eObjects.frmSearchOrte), frmSearchOrte)
+				_frmSearchOrte = CType(_App.Objects.GetObject(clsApplication_Objects.eObjects.SearchOrt), frmSearchOrte)
 			End If
 
 			With _frmSearchOrte
@@ -191,11 +191,11 @@ Public Class frmEditReferenzort
 
 		With Map
 			.AllowEdit = True
-			.MapControlModus = clsMap.eMapControlModus.Karteneditor
-			.ClearGeometries(clsMap.eGeometrieTypes.Vektor)
+			.MapControlModus = clsMap.eMapControlModus.Digitalisierung
+			.ClearGeometries(clsMap.eGeometrieTypes.Lines)
 			.ClearGeometries(clsMap.eGeometrieTypes.Fundpunkt)
-			.ClearGeometries(clsMap.eGeometrieTypes.RasterFundpunkt)
-			.ClearGeometries(clsMap.eGeometrieTypes.Planquadrat)
+			.ClearGeometries(clsMap.eGeometrieTypes.Polygons)
+			.ClearGeometries(clsMap.eGeometrieTypes.Points)
 
 			' Only preloads a point when at least one coordinate is non-zero, following the same
 			' (0, 0) rule as KoordinatenText.
@@ -277,7 +277,7 @@ Public Class frmEditReferenzort
 
 	Public Sub ShowRasterAssistent()
 		Dim frm As New frmKoordinaten
-		Dim eToleranz As clsEnums.eToleranz
+		Dim eToleranz As BaseClasses.clsEnums.eToleranz
 		Dim i As Integer = 0
 
 
@@ -298,19 +298,19 @@ Public Class frmEditReferenzort
 
 						Select Case i
 							Case 0
-								eToleranz = clsEnums.eToleranz.Unbekannt
+								eToleranz = BaseClasses.clsEnums.eToleranz.Unbekannt
 							Case 1
-								eToleranz = clsEnums.eToleranz.Raster_50X20KM
+								eToleranz = BaseClasses.clsEnums.eToleranz.Raster_MTB
 							Case 2
-								eToleranz = clsEnums.eToleranz.Raster_10X5KM
+								eToleranz = BaseClasses.clsEnums.eToleranz.Raster_Quadrant
 							Case 3
-								eToleranz = clsEnums.eToleranz.Raster_1X1KM
+								eToleranz = BaseClasses.clsEnums.eToleranz.Raster_4tel_Quadrant
 							Case 4
-								eToleranz = clsEnums.eToleranz.Raster_100X100m
+								eToleranz = BaseClasses.clsEnums.eToleranz.Raster_16tel_Quadrant
 							Case 5
-								eToleranz = clsEnums.eToleranz.Raster_10X10m
+								eToleranz = BaseClasses.clsEnums.eToleranz.genau_500_bis_1000_m
 							Case Else
-								eToleranz = clsEnums.eToleranz.Raster_1X1m
+								eToleranz = BaseClasses.clsEnums.eToleranz.genau_bis_100_m
 						End Select
 
 						SetKoordsInt(.xWGS84, .yWGS84)
@@ -427,13 +427,13 @@ Public Class frmEditReferenzort
 		' same mode back.
 		Select Case UpdateData.UpdateMode
 
-			Case clsEnums.eBirdBaseUpdateReferencePlaceUpdateMode.NewOrt_UseCurrent_Coords_Vector
+			Case BaseClasses.clsEnums.eBirdBaseUpdateReferencePlaceUpdateMode.NewGUIDOrtPreserveCoords
 				optModus1.Checked = True
-			Case clsEnums.eBirdBaseUpdateReferencePlaceUpdateMode.NewOrt_UseCurrent_Vector_Coords
+			Case BaseClasses.clsEnums.eBirdBaseUpdateReferencePlaceUpdateMode.NewGUIDOrtPreserveVector
 				optModus4.Checked = True
-			Case clsEnums.eBirdBaseUpdateReferencePlaceUpdateMode.NewOrt_UseCurrent_NewCoords_Vector_Empty
+			Case BaseClasses.clsEnums.eBirdBaseUpdateReferencePlaceUpdateMode.NewGUIDOrt
 				optModus2.Checked = True
-			Case clsEnums.eBirdBaseUpdateReferencePlaceUpdateMode.NewOrt_UseCurrent_Vector
+			Case BaseClasses.clsEnums.eBirdBaseUpdateReferencePlaceUpdateMode.NewGUIDOrtNewDirectionCorrectur
 				optModus3.Checked = True
 		End Select
 
@@ -465,7 +465,7 @@ Public Class frmEditReferenzort
 				_SortBy.Add(CStr(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Toleranz)))
 
 				With txtToleranz
-					.Type = FilterTextBox.eType.Combo
+					.Type = FilterTextBox.eType.DropDownList
 					.OwnerForm = ParentForm
 					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Toleranz, True, 0, cID_Modul, "", ""), CStr(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Toleranz)), CStr(_App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Toleranz)), _SortBy)
 					.IsShowAllIfOnlyOneLeft = True
@@ -533,10 +533,10 @@ Public Class frmEditReferenzort
 	''' checked button decides the mode.
 	''' </summary>
 	Private Sub optModus1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optModus1.CheckedChanged, optModus2.CheckedChanged, optModus3.CheckedChanged, optModus4.CheckedChanged
-		If optModus1.Checked Then UpdateData.UpdateMode = clsEnums.eBirdBaseUpdateReferencePlaceUpdateMode.NewOrt_UseCurrent_Coords_Vector
-		If optModus2.Checked Then UpdateData.UpdateMode = clsEnums.eBirdBaseUpdateReferencePlaceUpdateMode.NewOrt_UseCurrent_NewCoords_Vector_Empty
-		If optModus3.Checked Then UpdateData.UpdateMode = clsEnums.eBirdBaseUpdateReferencePlaceUpdateMode.NewOrt_UseCurrent_Vector
-		If optModus4.Checked Then UpdateData.UpdateMode = clsEnums.eBirdBaseUpdateReferencePlaceUpdateMode.NewOrt_UseCurrent_Vector_Coords
+		If optModus1.Checked Then UpdateData.UpdateMode = BaseClasses.clsEnums.eBirdBaseUpdateReferencePlaceUpdateMode.NewGUIDOrtPreserveCoords
+		If optModus2.Checked Then UpdateData.UpdateMode = BaseClasses.clsEnums.eBirdBaseUpdateReferencePlaceUpdateMode.NewGUIDOrt
+		If optModus3.Checked Then UpdateData.UpdateMode = BaseClasses.clsEnums.eBirdBaseUpdateReferencePlaceUpdateMode.NewGUIDOrtNewDirectionCorrectur
+		If optModus4.Checked Then UpdateData.UpdateMode = BaseClasses.clsEnums.eBirdBaseUpdateReferencePlaceUpdateMode.NewGUIDOrtPreserveVector
 	End Sub
 
 	Private Sub txtOrtsbezeichnung_ValueChanged(ByVal Sender As Object) Handles txtOrtsbezeichnung.ValueChanged

@@ -82,11 +82,11 @@ Partial Class frmEditVector
         Me.txtVectorGrad.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtVectorGrad.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtVectorGrad.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtVectorGrad.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.LocationImage
+        Me.txtVectorGrad.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtVectorGrad.ButtonTabStop = False
         Me.txtVectorGrad.ButtonToolTip = "Richtungskorrektur erfassen"
         Me.txtVectorGrad.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtVectorGrad.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.AlsListe
+        Me.txtVectorGrad.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtVectorGrad.ContextMenuInt = Nothing
         Me.txtVectorGrad.DisplayMember = ""
         Me.txtVectorGrad.DisplayText = ""
@@ -123,7 +123,7 @@ Partial Class frmEditVector
         Me.txtVectorGrad.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtVectorGrad.TextColor = System.Drawing.Color.Black
         Me.txtVectorGrad.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtVectorGrad.Type = NORNERIO.Standard.Controls.Eingabe.eType.Gitter
+        Me.txtVectorGrad.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtVectorGrad.Value = ""
         Me.txtVectorGrad.ValueMember = ""
         '
@@ -135,11 +135,11 @@ Partial Class frmEditVector
         Me.txtVectorMeter.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtVectorMeter.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtVectorMeter.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtVectorMeter.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.LocationImage
+        Me.txtVectorMeter.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Points
         Me.txtVectorMeter.ButtonTabStop = False
         Me.txtVectorMeter.ButtonToolTip = "Abweichende Koordinate erfassen"
         Me.txtVectorMeter.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtVectorMeter.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.AlsListe
+        Me.txtVectorMeter.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.CancelEvent
         Me.txtVectorMeter.ContextMenuInt = Nothing
         Me.txtVectorMeter.DisplayMember = ""
         Me.txtVectorMeter.DisplayText = ""
@@ -176,7 +176,7 @@ Partial Class frmEditVector
         Me.txtVectorMeter.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtVectorMeter.TextColor = System.Drawing.Color.Black
         Me.txtVectorMeter.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtVectorMeter.Type = NORNERIO.Standard.Controls.Eingabe.eType.Integer
+        Me.txtVectorMeter.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtVectorMeter.Value = ""
         Me.txtVectorMeter.ValueMember = ""
         '

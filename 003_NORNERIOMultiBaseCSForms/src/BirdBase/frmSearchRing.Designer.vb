@@ -130,11 +130,11 @@ Partial Class frmSearchRing
         Me.txtAktenzeichen.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAktenzeichen.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAktenzeichen.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAktenzeichen.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Kein_Bild
+        Me.txtAktenzeichen.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtAktenzeichen.ButtonTabStop = False
         Me.txtAktenzeichen.ButtonToolTip = ""
         Me.txtAktenzeichen.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
-        Me.txtAktenzeichen.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Enthält
+        Me.txtAktenzeichen.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
         Me.txtAktenzeichen.ContextMenuInt = Nothing
         Me.txtAktenzeichen.DisplayMember = ""
         Me.txtAktenzeichen.DisplayText = ""
@@ -168,7 +168,7 @@ Partial Class frmSearchRing
         Me.txtAktenzeichen.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtAktenzeichen.TextColor = System.Drawing.Color.Black
         Me.txtAktenzeichen.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtAktenzeichen.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textfeld
+        Me.txtAktenzeichen.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAktenzeichen.Value = ""
         Me.txtAktenzeichen.ValueMember = ""
         '
@@ -180,11 +180,11 @@ Partial Class frmSearchRing
         Me.txtRingnummer.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtRingnummer.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtRingnummer.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtRingnummer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Kein_Bild
+        Me.txtRingnummer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtRingnummer.ButtonTabStop = False
         Me.txtRingnummer.ButtonToolTip = ""
         Me.txtRingnummer.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
-        Me.txtRingnummer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Enthält
+        Me.txtRingnummer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.UseFirst
         Me.txtRingnummer.ContextMenuInt = Nothing
         Me.txtRingnummer.DisplayMember = ""
         Me.txtRingnummer.DisplayText = ""
@@ -218,7 +218,7 @@ Partial Class frmSearchRing
         Me.txtRingnummer.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtRingnummer.TextColor = System.Drawing.Color.Black
         Me.txtRingnummer.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtRingnummer.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textfeld
+        Me.txtRingnummer.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtRingnummer.Value = ""
         Me.txtRingnummer.ValueMember = ""
         '
@@ -324,7 +324,7 @@ Partial Class frmSearchRing
         Me.GridGroupingControl.ColumnMinWidth = 100
         Me.GridGroupingControl.Dock = System.Windows.Forms.DockStyle.Fill
         Me.GridGroupingControl.ExcludeColumns = CType(resources.GetObject("GridGroupingControl.ExcludeColumns"), System.Collections.Generic.List(Of String))
-        Me.GridGroupingControl.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.Per_Klick_oeffnen
+        Me.GridGroupingControl.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.DropDown
         Me.GridGroupingControl.FreezeCaption = False
         Me.GridGroupingControl.InternContextmenuOnHeaders_Enabled = False
         Me.GridGroupingControl.InternContextmenuOnHeaders_ShowColumnSchema = False

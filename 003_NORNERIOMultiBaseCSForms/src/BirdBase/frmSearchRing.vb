@@ -255,13 +255,13 @@ Public Class frmSearchRing : Inherits ComponentFactory.Krypton.Toolkit.KryptonFo
         Dim StandardColumns As New List(Of String)
 
         StandardColumns.Clear()
-        StandardColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.BirdBaseZentralen))
+        StandardColumns.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Zentralen))
 
         Dim ctl As FilterTextBox = txtZentrale
         With ctl
             .Type = 2
             .OwnerForm = ParentForm
-            .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.BirdBaseZentralen, True, 0, cID_Modul, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.BirdBaseZentralen), _App.NetObjects.ComboBoxDatasets.ValueMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.BirdBaseZentralen), StandardColumns)
+            .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Zentralen, True, 0, cID_Modul, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Zentralen), _App.NetObjects.ComboBoxDatasets.ValueMember(NORNERIO.MultiBaseCS.BaseClasses.clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Zentralen), StandardColumns)
             .IsShowAllIfOnlyOneLeft = True
         End With
         If txtZentrale.MustRefresh = True Then txtZentrale.Refresh()
@@ -411,7 +411,7 @@ Public Class frmSearchRing : Inherits ComponentFactory.Krypton.Toolkit.KryptonFo
             ' SQL Server and Access wrap both sides in UPPER, so the match ignores case. Every
             ' other DBMS compares the values as stored.
             Select Case _App.Database.DBMS
-                Case eDBMS.SQLServer, eDBMS.MSAccess
+                Case eDBMS.eSQLServer, eDBMS.eAccess
                     SQLDaten_Zusatz.Append("UPPER(tblDatenZusatz.Aktenzeichen) LIKE UPPER('" & testValue & "')")
                 Case Else
                     SQLDaten_Zusatz.Append("tblDatenZusatz.Aktenzeichen LIKE '" & testValue & "'")
@@ -430,7 +430,7 @@ Public Class frmSearchRing : Inherits ComponentFactory.Krypton.Toolkit.KryptonFo
             If SQLDaten_Zentrale.Length > 0 Then SQLDaten_Zentrale.Append(" AND ")
 
             Select Case _App.Database.DBMS
-                Case eDBMS.SQLServer, eDBMS.MSAccess
+                Case eDBMS.eSQLServer, eDBMS.eAccess
                     ' The whole centre list is upper-cased to match the UPPER applied to the
                     ' column.
                     SQLDaten_Zentrale.Append("UPPER(tblDaten.Zentrale) IN (" & testValue.ToUpper & ")")
@@ -441,7 +441,7 @@ Public Class frmSearchRing : Inherits ComponentFactory.Krypton.Toolkit.KryptonFo
             If SQLAlias_Zentrale.Length > 0 Then SQLAlias_Zentrale.Append(" AND ")
 
             Select Case _App.Database.DBMS
-                Case eDBMS.SQLServer, eDBMS.MSAccess
+                Case eDBMS.eSQLServer, eDBMS.eAccess
                     SQLAlias_Zentrale.Append("UPPER(tblRingnummerAlias.Alias_Zentrale) IN (" & testValue.ToUpper & ")")
                 Case Else
                     SQLAlias_Zentrale.Append("tblRingnummerAlias.Alias_Zentrale IN (" & testValue & ")")
@@ -456,7 +456,7 @@ Public Class frmSearchRing : Inherits ComponentFactory.Krypton.Toolkit.KryptonFo
             If SQLDaten_Zentrale.Length > 0 Then SQLDaten_Zentrale.Append(" AND ")
 
             Select Case _App.Database.DBMS
-                Case eDBMS.SQLServer, eDBMS.MSAccess
+                Case eDBMS.eSQLServer, eDBMS.eAccess
                     SQLDaten_Zentrale.Append("UPPER(tblDaten.Ringserie) LIKE UPPER('" & testValue & "')")
                 Case Else
                     SQLDaten_Zentrale.Append("tblDaten.Ringserie LIKE '" & testValue & "'")
@@ -465,7 +465,7 @@ Public Class frmSearchRing : Inherits ComponentFactory.Krypton.Toolkit.KryptonFo
             If SQLAlias_Zentrale.Length > 0 Then SQLAlias_Zentrale.Append(" AND ")
 
             Select Case _App.Database.DBMS
-                Case eDBMS.SQLServer, eDBMS.MSAccess
+                Case eDBMS.eSQLServer, eDBMS.eAccess
                     SQLAlias_Zentrale.Append("UPPER(tblRingnummerAlias.Alias_Ringserie) LIKE UPPER('" & testValue & "')")
                 Case Else
                     SQLAlias_Zentrale.Append("tblRingnummerAlias.Alias_Ringserie LIKE '" & testValue & "'")
@@ -487,7 +487,7 @@ Public Class frmSearchRing : Inherits ComponentFactory.Krypton.Toolkit.KryptonFo
             If SQLDaten_Zentrale.Length > 0 Then SQLDaten_Zentrale.Append(" AND ")
 
             Select Case _App.Database.DBMS
-                Case eDBMS.SQLServer, eDBMS.MSAccess
+                Case eDBMS.eSQLServer, eDBMS.eAccess
                     SQLDaten_Zentrale.Append("UPPER(tblDaten.Ringnummer) LIKE UPPER('" & testValue & "')")
                 Case Else
                     SQLDaten_Zentrale.Append("tblDaten.Ringnummer LIKE '" & testValue & "'")
@@ -496,7 +496,7 @@ Public Class frmSearchRing : Inherits ComponentFactory.Krypton.Toolkit.KryptonFo
             If SQLAlias_Zentrale.Length > 0 Then SQLAlias_Zentrale.Append(" AND ")
 
             Select Case _App.Database.DBMS
-                Case eDBMS.SQLServer, eDBMS.MSAccess
+                Case eDBMS.eSQLServer, eDBMS.eAccess
                     SQLAlias_Zentrale.Append("UPPER(tblRingnummerAlias.Alias_Ringnummer) LIKE UPPER('" & testValue & "')")
                 Case Else
                     SQLAlias_Zentrale.Append("tblRingnummerAlias.Alias_Ringnummer LIKE '" & testValue & "'")
@@ -602,7 +602,7 @@ Public Class frmSearchRing : Inherits ComponentFactory.Krypton.Toolkit.KryptonFo
             If SQLDaten_Zusatz.Length > 0 Then SQLDaten_Zusatz.Append(" AND ")
 
             Select Case _App.Database.DBMS
-                Case eDBMS.SQLServer, eDBMS.MSAccess
+                Case eDBMS.eSQLServer, eDBMS.eAccess
                     SQLDaten_Zusatz.Append("UPPER(tblDatenZusatz.Aktenzeichen) LIKE UPPER('" & testValue & "')")
                 Case Else
                     SQLDaten_Zusatz.Append("tblDatenZusatz.Aktenzeichen LIKE '" & testValue & "'")
@@ -619,7 +619,7 @@ Public Class frmSearchRing : Inherits ComponentFactory.Krypton.Toolkit.KryptonFo
             End If
 
             Select Case _App.Database.DBMS
-                Case eDBMS.SQLServer, eDBMS.MSAccess
+                Case eDBMS.eSQLServer, eDBMS.eAccess
                     If SQLDaten_Zentrale.Length > 0 Then SQLDaten_Zentrale.Append(" AND ")
                     SQLDaten_Zentrale.Append("UPPER(tblDaten.Zentrale) IN (" & testValue.ToUpper & ")")
 
@@ -638,7 +638,7 @@ Public Class frmSearchRing : Inherits ComponentFactory.Krypton.Toolkit.KryptonFo
             testValue = Ringserie.Trim.Replace("*", "%").Replace("'", "''")
 
             Select Case _App.Database.DBMS
-                Case eDBMS.SQLServer, eDBMS.MSAccess
+                Case eDBMS.eSQLServer, eDBMS.eAccess
                     If SQLDaten_Zentrale.Length > 0 Then SQLDaten_Zentrale.Append(" AND ")
                     SQLDaten_Zentrale.Append("UPPER(tblDaten.Ringserie) LIKE UPPER('" & testValue & "')")
 
@@ -657,7 +657,7 @@ Public Class frmSearchRing : Inherits ComponentFactory.Krypton.Toolkit.KryptonFo
             testValue = Ringnummer.Trim.Replace("*", "%").Replace("'", "''")
 
             Select Case _App.Database.DBMS
-                Case eDBMS.SQLServer, eDBMS.MSAccess
+                Case eDBMS.eSQLServer, eDBMS.eAccess
                     If SQLDaten_Zentrale.Length > 0 Then SQLDaten_Zentrale.Append(" AND ")
                     SQLDaten_Zentrale.Append("UPPER(tblDaten.Ringnummer) LIKE UPPER('" & testValue & "')")
 

@@ -332,7 +332,7 @@ Public Class Importe_List
         _MenuHelfer.EintragAnlegen(_ContextMenu, eMenu.cCMenu_Delete, "Import löschen",
             _App.NetObjects.RessourcenFiles.GetImage(Standard.RessourcenFiles.eIcons16.Papiertonne), "Import löschen", AddressOf Menu_Clicked)
 
-        If _App.Version.AppEdition = clsEnums.eAppEdition.vogelwarten Then
+        If _App.Version.AppEdition = clsEnums.eAppEdition.BirdBase Then
             _MenuHelfer.TrennerSetzen(eMenu.cCMenu_OpenSeperator)
             _MenuHelfer.EintragAnlegen(_ContextMenu, eMenu.cCMenu_CheckRingverwendung, "Ringverwendung prüfen",
                 Nothing, "Ringverwendung prüfen", AddressOf Menu_Clicked)
@@ -532,7 +532,7 @@ Public Class Importe_List
     End Function
 
     ''' <summary>
-    ''' Guests are refused before anything else. Users in the eigneDaten group may only delete
+    ''' Guests are refused before anything else. Users in the Erfasser group may only delete
     ''' imports whose GUID_User is their own, and other groups have no ownership check. With no
     ''' selection nothing happens.
     ''' </summary>
@@ -540,7 +540,7 @@ Public Class Importe_List
         Dim Import As clsImport
         Dim GUID_Import As String
 
-        If _App.User.UserGroup = clsEnums.eUserGroup.gast Then
+        If _App.User.UserGroup = clsEnums.eUserGroup.Gast_1 Then
             clsTaskDialog.ZeigeMeldung(Nothing, "Keine Berechtigung", "Sie besitzen keine Berechtigung Importe zu löschen.",
                                                _App.Version.AppTitle, MessageBoxButtons.OK,
                                                MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
@@ -554,7 +554,7 @@ Public Class Importe_List
             Import = New clsImport(_App, GUID_Import)
 
             Select Case _App.User.UserGroup
-                Case clsEnums.eUserGroup.eigneDaten
+                Case clsEnums.eUserGroup.Erfasser_2
                     If Standard.Components.clsGlobalFunctions.GUID_Equal(Import.GUID_User, _App.User.GUID_User) = False Then
                         clsTaskDialog.ZeigeMeldung(Nothing, "Keine Berechtigung", "Sie besitzen keine Berechtigung diesen Import zu löschen.",
                                                _App.Version.AppTitle, MessageBoxButtons.OK,
@@ -620,7 +620,7 @@ Public Class Importe_List
                     Import = New clsImport(_App, GUID_Import)
 
                     Select Case _App.User.UserGroup
-                        Case clsEnums.eUserGroup.eigneDaten
+                        Case clsEnums.eUserGroup.Erfasser_2
                             ' Every path through the loop calls PerformStepMaster exactly once, so
                             ' the master bar reaches Counter. A refused import is logged and
                             ' skipped, and the loop carries on.
@@ -635,7 +635,7 @@ Public Class Importe_List
                                 Message.Append(Import.FileName)
                                 If Message.Length > 0 Then Message.Append(": ")
                                 Message.Append("Sie besitzen keine Berechtigung diesen Import zu löschen.")
-                                progress.AddLogText(Message.ToString, eProgressLogType.Fehler)
+                                progress.AddLogText(Message.ToString, eProgressLogType.eError)
                                 progress.PerformStepMaster()
                                 Continue For
                             End If
@@ -651,7 +651,7 @@ Public Class Importe_List
                         Message.Append(Import.FileName)
                         If Message.Length > 0 Then Message.Append(": ")
                         Message.Append("Erfolgreich gelöscht.")
-                        progress.AddLogText(Message.ToString, eProgressLogType.Info)
+                        progress.AddLogText(Message.ToString, eProgressLogType.eInfo)
                     Else
                         Counter_NotDeleted = Counter_NotDeleted + 1
                         Message.Clear()
@@ -660,7 +660,7 @@ Public Class Importe_List
                         Message.Append(Import.FileName)
                         If Message.Length > 0 Then Message.Append(": ")
                         Message.Append("Löschen fehlgeschlagen.")
-                        progress.AddLogText(Message.ToString, eProgressLogType.Fehler)
+                        progress.AddLogText(Message.ToString, eProgressLogType.eError)
                     End If
 
                     progress.PerformStepMaster()
@@ -971,9 +971,9 @@ Public Class Importe_List
             _MenuHelfer.Eintrag(eMenu.cCMenu_Delete).Caption = "Importe löschen"
         End If
 
-        _MenuHelfer.Eintrag(eMenu.cCMenu_FilterRingnummern).Visible = _App.Version.AppEdition = clsEnums.eAppEdition.vogelwarten
+        _MenuHelfer.Eintrag(eMenu.cCMenu_FilterRingnummern).Visible = _App.Version.AppEdition = clsEnums.eAppEdition.BirdBase
 
-        If _App.Version.AppEdition = clsEnums.eAppEdition.vogelwarten Then
+        If _App.Version.AppEdition = clsEnums.eAppEdition.BirdBase Then
             _MenuHelfer.Eintrag(eMenu.cCMenu_SearchBeobachtungenWithKorrekturElemente).Visible = False
             _MenuHelfer.Eintrag(eMenu.cCMenu_SearchBeobachtungenWithKorrekturInformationen).Visible = True
             _MenuHelfer.Eintrag(eMenu.cCMenu_OpenSeperator).Visible = True
@@ -995,7 +995,7 @@ Public Class Importe_List
                     ' expressions must therefore stay CInt(...).ToString and not the enum name.
                     Dim ID_Importtyp As String = GridGroupingControl.SelectedValues("ID_Importtyp", "|", False).Trim
                     Select Case ID_Importtyp
-                        Case CInt(clsEnums.eImportTypes.BirdBase_Import).ToString
+                        Case CInt(clsEnums.eImportTypes.BirdBaseSDF).ToString
                             _MenuHelfer.Eintrag(eMenu.cCMenu_OpenRingbestand).Visible = True
                             _MenuHelfer.Eintrag(eMenu.cCMenu_OpenKontrollliste).Visible = True
                             _MenuHelfer.Eintrag(eMenu.cCMenu_OpenSeperator).Visible = True
@@ -1008,13 +1008,13 @@ Public Class Importe_List
                             _MenuHelfer.Eintrag(eMenu.cCMenu_CreateMailOhneRingbestand).Visible = True
                         ' Data-only imports and ring-stock imports offer only the control list.
                         ' The ring stock and the e-mail entries belong to the full import type.
-                        Case CInt(clsEnums.eImportTypes.BirdBase_Import_Data).ToString
+                        Case CInt(clsEnums.eImportTypes.BirdBaseOnline).ToString
                             _MenuHelfer.Eintrag(eMenu.cCMenu_OpenKontrollliste).Visible = True
                             _MenuHelfer.Eintrag(eMenu.cCMenu_OpenSeperator).Visible = True
 
                             _MenuHelfer.Eintrag(eMenu.cCMenu_CreateSeperator).Visible = True
                             _MenuHelfer.Eintrag(eMenu.cCMenu_CreateKontrollliste).Visible = True
-                        Case CInt(clsEnums.eImportTypes.BirdBase_Import_Ringbestand).ToString
+                        Case CInt(clsEnums.eImportTypes.BirdBaseEuring).ToString
                             _MenuHelfer.Eintrag(eMenu.cCMenu_OpenKontrollliste).Visible = True
                             _MenuHelfer.Eintrag(eMenu.cCMenu_OpenSeperator).Visible = True
 
@@ -1026,7 +1026,7 @@ Public Class Importe_List
         Else
             _MenuHelfer.Eintrag(eMenu.cCMenu_SearchBeobachtungenWithKorrekturElemente).Visible = True
             _MenuHelfer.Eintrag(eMenu.cCMenu_SearchBeobachtungenWithKorrekturInformationen).Visible = False
-            If _App.Version.AppEdition = clsEnums.eAppEdition.vogelwarten Then
+            If _App.Version.AppEdition = clsEnums.eAppEdition.BirdBase Then
                 _MenuHelfer.Eintrag(eMenu.cCMenu_OpenSeperator).Visible = False
             End If
         End If
@@ -1053,7 +1053,7 @@ Public Class Importe_List
         Dim GUID_Brief As String
         Dim Brief As clsBrief
 
-        GUID_Brief = Get_GUID_Brief(GUID_Import, clsEnums.eBrieftypen.Kontrolliste)
+        GUID_Brief = Get_GUID_Brief(GUID_Import, clsEnums.eBrieftypen.Kontrollliste)
         If GUID_Brief = "" Then
             clsTaskDialog.ZeigeMeldung(Nothing, "Kontrollliste nicht gefunden", "Es konnte keine Kontrollliste zu diesem Import in der Datenbank gefunden werden.",
                          _App.Version.AppTitle, MessageBoxButtons.OK,
@@ -1076,7 +1076,7 @@ Public Class Importe_List
         Dim GUID_Brief As String
         Dim Brief As clsBrief
 
-        GUID_Brief = Get_GUID_Brief(GUID_Import, clsEnums.eBrieftypen.Ringbestand)
+        GUID_Brief = Get_GUID_Brief(GUID_Import, clsEnums.eBrieftypen.Ringbestandsmeldung)
         If GUID_Brief = "" Then
             clsTaskDialog.ZeigeMeldung(Nothing, "Ringbestandsliste nicht gefunden", "Es konnte keine Ringbestandsliste zu diesem Import in der Datenbank gefunden werden.",
                              _App.Version.AppTitle, MessageBoxButtons.OK,
@@ -1109,7 +1109,7 @@ Public Class Importe_List
             If GUIDs.Count = 0 Then Exit Sub
             Dim Editor As New clsBeobachtungenEdit(_App)
             Editor.GUID_Daten = GUIDs
-            If Editor.SaveData(clsEnums.eEditDataField.CheckData_All, CStr(0), clsBeobachtungenEdit.eSpecialFunctions.None, "", "") = False Then
+            If Editor.SaveData(clsEnums.eEditDataField.DataValidAll, CStr(0), clsBeobachtungenEdit.eSpecialFunctions.None, "", "") = False Then
                 clsTaskDialog.ZeigeMeldung(Nothing, "Bearbeitung fehlgeschlagen", "Die Bearbeitung war nicht erfolgreich.",
                      _App.Version.AppTitle, MessageBoxButtons.OK,
                      MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
@@ -1138,7 +1138,7 @@ Public Class Importe_List
             If GUIDs.Count = 0 Then Exit Sub
             Dim Editor As New clsBeobachtungenEdit(_App)
             Editor.GUID_Daten = GUIDs
-            If Editor.SaveData(clsEnums.eEditDataField.Stats, CStr(0), clsBeobachtungenEdit.eSpecialFunctions.None, "", "") = False Then
+            If Editor.SaveData(clsEnums.eEditDataField.DataValid, CStr(0), clsBeobachtungenEdit.eSpecialFunctions.None, "", "") = False Then
                 clsTaskDialog.ZeigeMeldung(Nothing, "Bearbeitung fehlgeschlagen", "Die Bearbeitung war nicht erfolgreich.",
                 _App.Version.AppTitle, MessageBoxButtons.OK,
                 MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
@@ -1165,7 +1165,7 @@ Public Class Importe_List
             If GUIDs.Count = 0 Then Exit Sub
             Dim Editor As New clsBeobachtungenEdit(_App)
             Editor.GUID_Daten = GUIDs
-            If Editor.SaveData(clsEnums.eEditDataField.Kontrolliste, CStr(0), clsBeobachtungenEdit.eSpecialFunctions.None, "", "") = False Then
+            If Editor.SaveData(clsEnums.eEditDataField.KorrekturDataValid, CStr(0), clsBeobachtungenEdit.eSpecialFunctions.None, "", "") = False Then
                 clsTaskDialog.ZeigeMeldung(Nothing, "Bearbeitung fehlgeschlagen", "Die Bearbeitung war nicht erfolgreich.",
                 _App.Version.AppTitle, MessageBoxButtons.OK,
                 MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
@@ -1192,7 +1192,7 @@ Public Class Importe_List
             If GUIDs.Count = 0 Then Exit Sub
             Dim Editor As New clsBeobachtungenEdit(_App)
             Editor.GUID_Daten = GUIDs
-            If Editor.SaveData(clsEnums.eEditDataField.Report, CStr(0), clsBeobachtungenEdit.eSpecialFunctions.None, "", "") = False Then
+            If Editor.SaveData(clsEnums.eEditDataField.DruckstatusValid, CStr(0), clsBeobachtungenEdit.eSpecialFunctions.None, "", "") = False Then
                 clsTaskDialog.ZeigeMeldung(Nothing, "Bearbeitung fehlgeschlagen", "Die Bearbeitung war nicht erfolgreich.",
                 _App.Version.AppTitle, MessageBoxButtons.OK,
                 MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
@@ -1342,7 +1342,7 @@ Public Class Importe_List
         Dim Files As New List(Of String)
         Dim Funcs As New clsBirdBaseFunctions(_App)
         Dim Tempdir As String = ""
-        Dim PDF As Standard.PDF.Engine.PdfLegacyDocument
+        Dim PDF As Standard.PDF.SyncfusionPDF.PDFDocument
 
         Try
             If GUID_Import = "" Then Exit Sub
@@ -1351,9 +1351,9 @@ Public Class Importe_List
 
             Dim ID_Brieftyp As clsEnums.eBrieftypen
             If IsWithRingbestand = True Then
-                ID_Brieftyp = clsEnums.eBrieftypen.KontrollModus
+                ID_Brieftyp = clsEnums.eBrieftypen.EMailImportMitRingbestand
             Else
-                ID_Brieftyp = clsEnums.eBrieftypen.KontrollModusOhneRingbestand
+                ID_Brieftyp = clsEnums.eBrieftypen.EMailImportOhneRingbestand
             End If
             Dim Import As New clsImport(_App, GUID_Import)
             Dim GUID_Beobachter As String = Import.GUID_Beobachter
@@ -1411,7 +1411,7 @@ Public Class Importe_List
             If Tempdir.EndsWith("\") = False Then Tempdir = Tempdir & "\"
 
             'Kontrollliste als E-Mail-Anhang erzeugen
-            Dim FileName As String = Funcs.GetPDFFileName("", "", "", Import.FileName, clsEnums.eBrieftypen.Kontrolliste)
+            Dim FileName As String = Funcs.GetPDFFileName("", "", "", Import.FileName, clsEnums.eBrieftypen.Kontrollliste)
             Dim FileNameExt As String = FileName & ".pdf"
             ' An existing temp file is never overwritten. The name gets _2, _3 and so on until it
             ' is free. Example: with "X.pdf" and "X_2.pdf" taken, "X_3.pdf" is used.
@@ -1431,16 +1431,16 @@ Public Class Importe_List
             PDF = CreateKontrollliste(GUID_Import)
             ' With no observations, or after a cancel, no e-mail is created.
             If PDF Is Nothing = True Then Exit Sub
-            PDF.SaveWithBasisContent(Tempdir & FileName)
+            PDF.PDFDocument.Save(Tempdir & FileName)
             System.Windows.Forms.Application.DoEvents()
             If IO.File.Exists(Tempdir & FileName) = True Then
                 Files.Add(Tempdir & FileName)
             End If
 
             'Ringbestand als E-Mail-Anhang erzeugen
-            If CType(ID_Brieftyp, clsEnums.eBrieftypen) = clsEnums.eBrieftypen.KontrollModus Then
+            If CType(ID_Brieftyp, clsEnums.eBrieftypen) = clsEnums.eBrieftypen.EMailImportMitRingbestand Then
 
-                FileName = Funcs.GetPDFFileName("", "", Anrede, "", clsEnums.eBrieftypen.Ringbestand)
+                FileName = Funcs.GetPDFFileName("", "", Anrede, "", clsEnums.eBrieftypen.Ringbestandsmeldung)
                 FileNameExt = FileName & ".pdf"
                 If IO.File.Exists(Tempdir & FileNameExt) = True Then
                     Dim I As Integer
@@ -1456,7 +1456,7 @@ Public Class Importe_List
                 FileName = FileNameExt
 
                 PDF = Funcs.GetRingliste(Import.GUID_Beobachter)
-                PDF.SaveWithBasisContent(Tempdir & FileName)
+                PDF.PDFDocument.Save(Tempdir & FileName)
                 System.Windows.Forms.Application.DoEvents()
                 If IO.File.Exists(Tempdir & FileName) = True Then
                     Files.Add(Tempdir & FileName)
@@ -1479,7 +1479,7 @@ Public Class Importe_List
     ''' loaded into it.
     ''' </summary>
     Private Sub CreateAndShowKontrollliste(GUID_Import As String)
-        Dim PDF As Standard.PDF.Engine.PdfLegacyDocument
+        Dim PDF As Standard.PDF.SyncfusionPDF.PDFDocument
 
         PDF = CreateKontrollliste(GUID_Import)
         If PDF Is Nothing = True Then Return
@@ -1492,7 +1492,7 @@ Public Class Importe_List
             .Icon = _App.NetObjects.RessourcenFiles.GetIcon(Standard.RessourcenFiles.eIcons16.kontrollliste_zeigen)
             .ShowIcon = True
             .Show()
-            .LoadDocument(PDF.ToStreamWithBasisContent)
+            .LoadDocument(PDF.PDFDocumentStream)
         End With
     End Sub
 
@@ -1501,7 +1501,7 @@ Public Class Importe_List
     ''' tblDatenZusatz.ID_Vorgang. Returns Nothing when there is no data set, there are no rows, or
     ''' the user cancels.
     ''' </summary>
-    Private Function CreateKontrollliste(GUID_Import As String) As Standard.PDF.Engine.PdfLegacyDocument
+    Private Function CreateKontrollliste(GUID_Import As String) As Standard.PDF.SyncfusionPDF.PDFDocument
         Dim Daten As DataSet
         Dim SQL As StringBuilder
         Dim Func As New clsBirdBaseFunctions(_App)
@@ -1516,7 +1516,7 @@ Public Class Importe_List
         Dim Briefedit As clsBriefEditor
         Dim Beobachter As clsBeobachter
         Dim GUID_Beobachter As String = ""
-        Dim PDF As Standard.PDF.Engine.PdfLegacyDocument
+        Dim PDF As Standard.PDF.SyncfusionPDF.PDFDocument
         Dim Progress As IProgressTask = Nothing
         Dim Aktenzeichen_From_HomeZentrale As String = ""
         Dim Aktenzeichen_Till_HomeZentrale As String = ""
@@ -1633,7 +1633,7 @@ Public Class Importe_List
                 .GUID_Beobachter = GUID_Beobachter
                 .GUID_Import = GUID_Import
             End With
-            PDF = Briefedit.GetPDFDocument(clsEnums.eBrieftypen.Kontrolliste)
+            PDF = Briefedit.GetPDFDocument(clsEnums.eBrieftypen.Kontrollliste)
 
             If IsNothing(Progress) Then
             Else
@@ -1660,7 +1660,7 @@ Public Class Importe_List
         Dim Import As New clsImport(_App, GUID_Import)
         Dim GUID_Beobachter As String = Import.GUID_Beobachter
         Dim Funcs As New clsBirdBaseFunctions(_App)
-        Dim PDF As Standard.PDF.Engine.PdfLegacyDocument
+        Dim PDF As Standard.PDF.SyncfusionPDF.PDFDocument
 
         PDF = Funcs.GetRingliste(GUID_Beobachter)
 
@@ -1670,7 +1670,7 @@ Public Class Importe_List
             .Icon = _App.NetObjects.RessourcenFiles.GetIcon(Standard.RessourcenFiles.eIcons16.kontrollliste_zeigen)
             .ShowIcon = True
             .Show()
-            .LoadDocument(PDF.ToStreamWithBasisContent)
+            .LoadDocument(PDF.PDFDocumentStream)
         End With
     End Sub
 

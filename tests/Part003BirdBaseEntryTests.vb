@@ -1,0 +1,67 @@
+Imports System.Reflection
+Imports NORNERIO.MultiBaseCS.BaseClasses
+Imports Npgsql
+
+''' <summary>Part 003: entering a BirdBase ringing record in frmEditBeobachtung on a PostgreSQL session.</summary>
+Public Class Part003BirdBaseEntryTests
+
+    Private Shared Sub Exec(App As clsApplication, Sql As String, ParamArray Values() As Object)
+        Using cmd As New NpgsqlCommand(Sql, CType(App.Database.OLEDBConnection, NpgsqlConnection))
+            For i = 0 To Values.Length - 1 : cmd.Parameters.AddWithValue("p" & i, Values(i)) : Next
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    Private Shared Function Ctl(frm As Object, Name As String) As Object
+        Return frm.GetType.GetField("_" & Name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(frm)
+    End Function
+
+    ' Job: BirdBase entering a ringing record. A new ringing (ring set by the caller as ctlBirdBase
+    ' does) gets species, date, place, ringer and age in the dialog; OK stores it.
+    <Fact>
+    Public Sub EnterRingingRecord_OK_IsStoredAndReadBack()
+        Dim Name = "mbcs_bbentry_" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Using c As New NpgsqlConnection(TestDb.ConnectionString)
+            c.Open()
+            Using cmd As New NpgsqlCommand("CREATE DATABASE " & Name, c) : cmd.ExecuteNonQuery() : End Using
+        End Using
+        Dim Cs = New NpgsqlConnectionStringBuilder(TestDb.ConnectionString) With {.Database = Name}.ConnectionString
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand("CREATE TABLE MultiBaseCS (ID INT)", c) : cmd.ExecuteNonQuery() : End Using
+        End Using
+        Dim App As New clsApplication
+        Dim ErrorMsg As String = ""
+        App.Database.ConnectDataBaseConnectionString("Provider=NPGSQL;" & Cs, ErrorMsg, False, True, True)
+        Assert.True(App.Database.Version.UpdateDataBase(False, ErrorMsg, False), ErrorMsg)
+        Dim Ringer = Guid.NewGuid, Ort = Guid.NewGuid
+        Exec(App, "INSERT INTO tblBeobachter (GUID_Beobachter, Beobachter, Flag_Deleted, Flag_Visible) VALUES (@p0, 'Beringer', 0, 1)", Ringer)
+        Exec(App, "INSERT INTO tblGeometrie (GUID_Ort, ID_Ort, Ortsbezeichnung, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp, xWGS84, yWGS84) VALUES (@p0, 1, 'Teich', 0, 0, 0, 1, 8.5, 52.1)", Ort)
+
+        Dim B As New clsBirdBaseBeobachtung(App) With {.ID_FundTyp = clsEnums.eFundTyp.Beringung, .Zentrale = "DEW", .Ringserie = "X", .Ringnummer = "12345"}
+        Dim GUID_Daten As String
+        Using frm As New NORNERIO.MultiBaseCS.Forms.BirdBase.frmEditBeobachtung(App)
+            frm.Beobachtung = B
+            frm.IsWriteProtected = False
+            frm.RefreshForm(False)
+            frm.Show()
+            System.Windows.Forms.Application.DoEvents()
+            Ctl(frm, "txtArt").Value = "1"
+            Ctl(frm, "txtAlter").Value = "1"
+            Ctl(frm, "txtDatum").Value = #5/1/2024#.ToShortDateString
+            Ctl(frm, "txtBeringer").Value = Ringer.ToString
+            frm.SetNewOrt(Ort.ToString)
+            frm.GetType.GetMethod("FormFooter_OKButtonClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, Nothing)
+            Assert.Equal(DialogResult.OK, frm.DialogResult)
+            GUID_Daten = frm.Beobachtung.GUID_Daten
+        End Using
+        Dim R As New clsBirdBaseBeobachtung(App)
+        Assert.True(R.FromGUID_Daten(GUID_Daten))
+        Assert.Equal("12345", R.Ringnummer)
+        Assert.Equal(#5/1/2024#, R.Datum.Value)
+        Assert.Equal(1, CInt(R.ID_Art))
+        Assert.Equal(Ringer.ToString.ToUpper, R.GUID_Beobachter.Trim("{"c, "}"c).ToUpper)
+        Assert.Equal(Ort.ToString.ToUpper, R.GUID_Ort.Trim("{"c, "}"c).ToUpper)
+    End Sub
+
+End Class

@@ -1,0 +1,121 @@
+Imports NORNERIO.MultiBaseCS.BaseClasses
+Imports NORNERIO.MultiBaseCS.Forms
+Imports NORNERIO.MultiBaseCS.UserControls
+Imports Npgsql
+
+''' <summary>Part 003: the module Liste (page ctlListe with its filter panel ctlListeFilter) in the main window.</summary>
+Public Class Part003ListeTests
+
+    ''' <summary>Starts the main program on a new database as Part003Tests does; Cs is that database.</summary>
+    Private Shared Function StartMain(ByRef Cs As String) As frmMain
+        Dim Name = "mbcs_p003li_" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Using c As New NpgsqlConnection(TestDb.ConnectionString)
+            c.Open()
+            Using cmd As New NpgsqlCommand("CREATE DATABASE " & Name, c) : cmd.ExecuteNonQuery() : End Using
+        End Using
+        Cs = New NpgsqlConnectionStringBuilder(TestDb.ConnectionString) With {.Database = Name}.ConnectionString
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand("CREATE TABLE MultiBaseCS (ID INT)", c) : cmd.ExecuteNonQuery() : End Using
+        End Using
+        Dim Folder = IO.Path.Combine(IO.Path.GetTempPath, Name)
+        IO.Directory.CreateDirectory(Folder)
+        IO.File.WriteAllText(IO.Path.Combine(Folder, "MultiBaseCS_Admin.ini"), "[Default]" & vbCrLf & "Verbindung Datenbank=Provider=NPGSQL;" & Cs & vbCrLf)
+        Dim Flags = {"NoSplashScreen", "NoDataBaseConnectionDialog"}
+        Using Key = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\MultiBaseCS")
+            Dim Saved = Flags.Select(Function(f) Key.GetValue(f)).ToList
+            Try
+                For Each f In Flags : Key.SetValue(f, "True") : Next
+                Dim App As New clsApplication
+                App.Version.AppPath = Folder
+                Return clsStart.StartSession(App)
+            Finally
+                For i = 0 To Flags.Length - 1
+                    If Saved(i) Is Nothing Then Key.DeleteValue(Flags(i), False) Else Key.SetValue(Flags(i), Saved(i))
+                Next
+                IO.Directory.Delete(Folder, True)
+            End Try
+        End Using
+    End Function
+
+    ''' <summary>Waits for the hit count the list counts in the background after loading (same connection).</summary>
+    Private Shared Function CountDone(L As Beobachtungen_List) As String
+        Dim Until = Now.AddSeconds(10)
+        Do While L.TrefferText = "" AndAlso Now < Until
+            System.Windows.Forms.Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+        Return L.TrefferText
+    End Function
+
+    ''' <summary>Main window on a database with the given observations (species, date), module Liste shown, list loaded and counted.</summary>
+    Private Shared Function OpenListe(ByRef Main As frmMain, ParamArray Rows() As (Art As Integer, Datum As Date?)) As ctlListe
+        Dim Cs As String = Nothing
+        Main = StartMain(Cs)
+        Main.Show()
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            For Each Row In Rows
+                Using cmd As New NpgsqlCommand("INSERT INTO tblDaten (GUID_Daten, ID_Art, Datum) VALUES (@g, @a, @d)", c)
+                    cmd.Parameters.AddWithValue("g", Guid.NewGuid) : cmd.Parameters.AddWithValue("a", Row.Art)
+                    cmd.Parameters.AddWithValue("d", If(Row.Datum.HasValue, CObj(Row.Datum.Value), DBNull.Value)) : cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+        Main.ShowModule(ShortcutBar.eModule.Liste)
+        Dim Page = Assert.IsType(Of ctlListe)(Main.Page)
+        Assert.True(Page.SetFilter(clsBeobachtungenList.eFilterModus.KeinFilter, "", NoMessage:=True))
+        Assert.Equal(Rows.Length, Page.NumRows)
+        Assert.Equal(Rows.Length & " Beobachtungen", CountDone(CType(Page.Controls.Find("Beobachtungen_List", True)(0), Beobachtungen_List)))
+        Return Page
+    End Function
+
+    ''' <summary>Opens the filter panel of the page.</summary>
+    Private Shared Function FilterPanel(Page As ctlListe) As ctlListeFilter
+        Page.DetailMode = ctlListe.eDetailMode.ListeFilter
+        Return FindAll(Page).OfType(Of ctlListeFilter).First
+    End Function
+
+    ' Job: the module Liste opens from the main window and lists the observations; the filter panel
+    ' (species condition, "Filter setzen") narrows the list to the matching observations.
+    <Fact>
+    Public Sub ModuleListe_ShowsObservations_FilterPanelReducesThem()
+        Dim Main As frmMain = Nothing
+        Try
+            Dim Page = OpenListe(Main, (1, Nothing), (1, Nothing), (2, Nothing))
+            Dim Filter = FilterPanel(Page)
+            ' The species search puts the finished condition into the field's Tag.
+            Filter.Controls.Find("txtArt", True)(0).Tag = "tblDaten.ID_Art=2"
+            CType(Filter.Controls.Find("cmdSetFilter2", True)(0), Button).PerformClick()
+            Assert.Equal(1, Page.NumRows)
+            Assert.Equal(clsBeobachtungenList.eFilterModus.FilterForm, Page.FilterModus)
+        Finally
+            Main?.Close()
+            Main?.Dispose()
+        End Try
+    End Sub
+
+    ' A single date in the filter panel means that whole day (observations with a time of day included).
+    <Fact>
+    Public Sub FilterPanel_SingleDate_KeepsObservationsOfThatDay()
+        Dim Main As frmMain = Nothing
+        Try
+            Dim Page = OpenListe(Main, (1, #2020-03-05 10:30#), (1, #2020-03-06#), (2, Nothing))
+            Dim Filter = FilterPanel(Page)
+            CType(Filter.Controls.Find("txtDatum", True)(0), NORNERIO.Standard.Controls.Eingabe).Value = "2020-03-05"
+            CType(Filter.Controls.Find("cmdSetFilter2", True)(0), Button).PerformClick()
+            Assert.Equal(1, Page.NumRows)
+        Finally
+            Main?.Close()
+            Main?.Dispose()
+        End Try
+    End Sub
+
+    Private Shared Iterator Function FindAll(C As Control) As IEnumerable(Of Control)
+        For Each Child As Control In C.Controls
+            Yield Child
+            For Each Sub1 In FindAll(Child) : Yield Sub1 : Next
+        Next
+    End Function
+
+End Class
