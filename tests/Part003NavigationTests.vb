@@ -145,4 +145,29 @@ Public Class Part003NavigationTests
         End Try
     End Sub
 
+    ' Job: the Import and Export menus hand each format on to 005's dispatchers, which open that format's wizard.
+    <Fact>
+    Public Sub ImportExportMenus_OpenTheWizardOfTheFormat()
+        Dim Main = Start()
+        Dim Seen As New List(Of String)
+        Dim Answer As New Timer With {.Interval = 200}
+        AddHandler Answer.Tick, Sub()
+                                    Dim f = System.Windows.Forms.Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
+                                    If f IsNot Nothing Then Seen.Add(f.GetType.Name) : f.AutoValidate = AutoValidate.Disable : f.Close()
+                                End Sub
+        Try
+            Main.Show()
+            Answer.Start()
+            For Each Name In {"Export", "Import"}
+                Dim Menu = Main.MainMenuStrip.Items.Cast(Of ToolStripMenuItem).First(Function(m) m.Text = Name)
+                Menu.DropDownItems.OfType(Of ToolStripMenuItem).First(Function(m) m.Name = If(Name = "Export", clsEnums.eMenuConstants.cMenu_Export_DarwinCore, clsEnums.eMenuConstants.cMenu_Import_REST_Werbeo).ToString).PerformClick()
+            Next
+            Assert.Equal({"frmAssiExportDarwinCore", "frmAssiImportWerbeo"}, Seen)
+            Assert.False(Main.Application.IsBusy)
+        Finally
+            Answer.Stop()
+            Main.Dispose()
+        End Try
+    End Sub
+
 End Class

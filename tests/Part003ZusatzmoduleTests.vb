@@ -4,8 +4,8 @@ Imports NORNERIO.MultiBaseCS.UserControls
 Imports Npgsql
 
 ''' <summary>
-''' Part 003/009: the add-on modules page (Erweiterungen). Its list (Zusatzmodule) and frame (ctlZusatzmodule)
-''' are not yet in the build; this covers the documentation view the page hosts.
+''' Part 003/009: the add-on modules page (Erweiterungen): its frame (ctlZusatzmodule), list (Zusatzmodule) and
+''' the documentation view the page hosts.
 ''' </summary>
 Public Class Part003ZusatzmoduleTests
 
@@ -64,6 +64,98 @@ Public Class Part003ZusatzmoduleTests
                 Dim Rows = Grid.Table.Records.Cast(Of Syncfusion.Grouping.Record).Select(Function(r) CStr(r.Item("Beschreibung"))).ToArray
                 Assert.Equal({"Entlandung"}, Rows)
             End Using
+        Finally
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>The control of type T inside Owner (the pages are made in code and carry no name).</summary>
+    Private Shared Function FindControl(Of T As Control)(Owner As Control) As T
+        For Each c As Control In Owner.Controls
+            If TypeOf c Is T Then Return CType(c, T)
+            Dim Inner = FindControl(Of T)(c)
+            If Inner IsNot Nothing Then Return Inner
+        Next
+        Return Nothing
+    End Function
+
+    ' Job: the Erweiterungen page, opened from the main window, adds a Gewölle survey (an add-on record) at a
+    ' place and saves it; the survey is stored with the add-on type, place, date and remark.
+    <Fact>
+    Public Sub Erweiterungen_SavesGewoelleSurvey()
+        Dim Culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Dim Cs As String = "", App As clsApplication = Nothing
+        Dim Main = Start(Cs, App)
+        Dim Place = Guid.NewGuid
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand("INSERT INTO tblGeometrie (GUID_Ort, ID_Ort, Ortsbezeichnung, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp) VALUES (@o, 1, 'Scheune Hof Meyer', 0, 0, 0, 1)", c)
+                cmd.Parameters.AddWithValue("o", Place)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        Try
+            Main.Show()
+            Main.ShowModule(ShortcutBar.eModule.Erweiterungen)
+            Dim Page = FindControl(Of ctlZusatzmodule)(Main)
+            Assert.True(Page.Visible)
+            Page.AddInType = clsEnums.eAddInType.Gewoelle
+            Page.AddAufnahme()
+            Page.GUID_Ort = Place.ToString
+            Dim Daten = FindControl(Of Zusatzmodule_Daten_Gewoelle)(Page)
+            Assert.Equal("Scheune Hof Meyer", CType(Daten.Controls.Find("txtOrtsbezeichnung", True)(0), NORNERIO.Standard.Controls.Eingabe).Value)
+            CType(Daten.Controls.Find("txtDatum", True)(0), NORNERIO.Standard.Controls.Eingabe).Value = "12.04.2024"
+            CType(Daten.Controls.Find("txtBemerkung", True)(0), NORNERIO.Standard.Controls.Eingabe).Value = "Schleiereule, 14 Gewölle"
+            Dim ErrMsg As String = ""
+            Assert.True(Page.Aufnahme_Store(ErrMsg), ErrMsg)
+            Using c As New NpgsqlConnection(Cs)
+                c.Open()
+                Using cmd As New NpgsqlCommand("SELECT ID_Aufnahmetyp, Datum, Bemerkung FROM tblAufnahme WHERE GUID_Ort=@o", c)
+                    cmd.Parameters.AddWithValue("o", Place)
+                    Using r = cmd.ExecuteReader()
+                        Assert.True(r.Read())
+                        Assert.Equal(CInt(clsEnums.eAddInType.Gewoelle), CInt(r(0)))
+                        Assert.Equal(New Date(2024, 4, 12), CDate(r(1)).Date)
+                        Assert.Equal("Schleiereule, 14 Gewölle", CStr(r(2)))
+                        Assert.False(r.Read())
+                    End Using
+                End Using
+            End Using
+        Finally
+            Main.Close()
+            Main.Dispose()
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+        End Try
+    End Sub
+
+    ' The page's next-record command steps to the next place holding records of the chosen add-on (beaver),
+    ' skipping places without them.
+    <Fact>
+    Public Sub Erweiterungen_NextStepsToNextPlaceOfAddIn()
+        Dim Cs As String = "", App As clsApplication = Nothing
+        Dim Main = Start(Cs, App)
+        Dim Aue = New Guid("11111111-0000-0000-0000-000000000001"), Bach = New Guid("22222222-0000-0000-0000-000000000002"), Cham = New Guid("33333333-0000-0000-0000-000000000003")
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand("INSERT INTO tblGeometrie (GUID_Ort, ID_Ort, Ortsbezeichnung, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp) VALUES (@a, 1, 'Aue', 0, 0, 0, 1), (@b, 2, 'Bach', 0, 0, 0, 1), (@c, 3, 'Cham', 0, 0, 0, 1);" &
+                                           "INSERT INTO tblDaten (GUID_Daten, GUID_Ort, ID_AddIn) VALUES (@d1, @a, 1), (@d2, @b, 2), (@d3, @c, 1)", c)
+                cmd.Parameters.AddWithValue("a", Aue) : cmd.Parameters.AddWithValue("b", Bach) : cmd.Parameters.AddWithValue("c", Cham)
+                cmd.Parameters.AddWithValue("d1", Guid.NewGuid) : cmd.Parameters.AddWithValue("d2", Guid.NewGuid) : cmd.Parameters.AddWithValue("d3", Guid.NewGuid)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        Try
+            Main.Show()
+            Main.ShowModule(ShortcutBar.eModule.Erweiterungen)
+            Dim Page = FindControl(Of ctlZusatzmodule)(Main)
+            Page.AddInType = clsEnums.eAddInType.Biber
+            Page.GUID_Ort = Aue.ToString
+            Page.Navigate(clsEnums.eNavigation.NextItem)
+            Assert.Equal(Cham, New Guid(Page.GUID_Ort))
+            Page.Navigate(clsEnums.eNavigation.NextItem)
+            Assert.Equal(Cham, New Guid(Page.GUID_Ort))
         Finally
             Main.Close()
             Main.Dispose()

@@ -64,6 +64,64 @@ Public Class Part005MbcsTests
         IO.File.Delete(FileName)
     End Sub
 
+    ''' <summary>Imports an exchange file the way the import dispatcher does for MBCS_File (source opened by SetImportDataBase, in a transaction).</summary>
+    Private Shared Function ImportMbce(App As clsApplication, FileName As String) As clsImport_MBCS_MultiBaseCS
+        Dim Import As New clsImport_MBCS_MultiBaseCS(App) With {.FileName = FileName, .ShowProgress = False}
+        Assert.True(App.NetObjects.Functions.SetImportDataBase(App, FileName, False, Import.Properties.DataBase, Import.Properties.Dataset, False, ""))
+        App.Database.BeginTransaction()
+        Assert.Equal(NORNERIO.MultiBaseCS.Interfaces.clsEnums.eImportResult.Successful, Import.StartImport())
+        App.Database.CommitTransaction()
+        Return Import
+    End Function
+
+    ' Job: observations exported to an exchange file (.mbce) are imported by the MBCS import engine into a second,
+    ' empty database: the observation arrives with its species, place and observer.
+    <Fact>
+    Public Sub MbcsExport_ThenImport_BringsObservationIntoEmptyDatabase()
+        Dim CsA As String = "", CsB As String = ""
+        Dim AppA = NewSession(CsA)
+        Dim Ort = Guid.NewGuid, Beobachter = Guid.NewGuid
+        Dim B = AddObservation(AppA, CsA, "Amsel am Bach")
+        Using c As New NpgsqlConnection(CsA)
+            c.Open()
+            Using cmd As New NpgsqlCommand("INSERT INTO tblGeometrie (GUID_Ort, ID_Ort, Ortsbezeichnung, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp) VALUES (@o, 1, 'Bachaue', 0, 0, 0, 1); " &
+                                           "INSERT INTO tblBeobachter (GUID_Beobachter, ID_Beobachter, Beobachter, Flag_Deleted, Flag_Visible) VALUES (@b, 1, 'Erika Muster', 0, 1); " &
+                                           "UPDATE tblDaten SET GUID_Ort=@o, GUID_Beobachter=@b WHERE GUID_Daten=@d", c)
+                cmd.Parameters.AddWithValue("o", Ort) : cmd.Parameters.AddWithValue("b", Beobachter) : cmd.Parameters.AddWithValue("d", Guid.Parse(B.GUID_Daten))
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        Dim FileName = IO.Path.Combine(IO.Path.GetTempPath(), "p005_" & Guid.NewGuid.ToString("N") & ".mbce")
+        Dim Export As New clsExport_MBCS_MultiBaseCS(AppA) With {.FileName = FileName, .ShowProgress = False, .Properties = New clsExport_MBCS_MultiBaseCS_Properties}
+        Export.GUIDs_Daten.Add(B.GUID_Daten)
+        Assert.True(Export.StartExport() AndAlso Export.DoExport())
+
+        Dim AppB = NewSession(CsB)
+        AddSpecies(CsB)
+        ImportMbce(AppB, FileName)
+        Dim Row = AppB.Database.GetDataset("SELECT tblDaten.Bemerkung, tblDaten.ID_Art, tblGeometrie.Ortsbezeichnung, tblBeobachter.Beobachter FROM (tblDaten INNER JOIN tblGeometrie ON tblDaten.GUID_Ort=tblGeometrie.GUID_Ort) INNER JOIN tblBeobachter ON tblDaten.GUID_Beobachter=tblBeobachter.GUID_Beobachter").Tables(0).Rows.Cast(Of DataRow).Single()
+        Assert.Equal({"Amsel am Bach", "2001", "Bachaue", "Erika Muster"}, Row.ItemArray.Select(Function(v) CStr(v)).ToArray())
+        IO.File.Delete(FileName)
+    End Sub
+
+    ' Rule: a record the target already holds is not inserted again; importing the same file twice leaves one observation.
+    <Fact>
+    Public Sub MbcsImport_SameFileTwice_KeepsOneObservation()
+        Dim CsA As String = "", CsB As String = ""
+        Dim AppA = NewSession(CsA)
+        Dim B = AddObservation(AppA, CsA, "Amsel im Hof")
+        Dim FileName = IO.Path.Combine(IO.Path.GetTempPath(), "p005_" & Guid.NewGuid.ToString("N") & ".mbce")
+        Dim Export As New clsExport_MBCS_MultiBaseCS(AppA) With {.FileName = FileName, .ShowProgress = False, .Properties = New clsExport_MBCS_MultiBaseCS_Properties}
+        Export.GUIDs_Daten.Add(B.GUID_Daten)
+        Assert.True(Export.StartExport() AndAlso Export.DoExport())
+        Dim AppB = NewSession(CsB)
+        AddSpecies(CsB)
+        Assert.Equal(1, ImportMbce(AppB, FileName).Counter_Inserted(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.tblDaten))
+        Assert.Equal(0, ImportMbce(AppB, FileName).Counter_Inserted(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.tblDaten))
+        Assert.Equal("1", CStr(AppB.Database.GetDataset("SELECT COUNT(*) FROM tblDaten").Tables(0).Rows(0)(0)))
+        IO.File.Delete(FileName)
+    End Sub
+
     ' Job: an observation goes to the naturgucker portal (local stand-in) and comes back from it into another database.
     <Fact>
     Public Sub NaturguckerExport_ThenImport_BringsObservationIntoOtherDatabase()

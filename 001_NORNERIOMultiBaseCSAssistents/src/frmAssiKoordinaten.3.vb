@@ -146,7 +146,7 @@ Partial Public Class frmAssiKoordinaten
                         Exit Sub
                     End If
 
-                    If _RasterTK25 Is Nothing Then _RasterTK25 = New clsRaster(clsRaster.eRasterType.TK25, 0, 0, 0, 0)
+                    If _RasterTK25 Is Nothing Then _RasterTK25 = New clsRaster(clsRaster.eRasterType.Germany_TK_25, 0, 0, 0, 0)
 
                     Dim Blatt As clsRasterItem = _RasterTK25.GetRaster(CInt(Me.txtTK25MTB.Value))
 
@@ -155,9 +155,9 @@ Partial Public Class frmAssiKoordinaten
                     Dim _Minutenfeld As NetTopologySuite.Geometries.Polygon = Blatt.ChildPolygonMinutenfeld(_Quadrant, _Minutenraster, Me.cboTK25MinutenRasterModus.Value)
                     ' The minute-field centroid is passed as EPSG 4258. The raster value kept
                     ' afterwards is read back from the resulting point rather than taken from the
-                    ' input.
+                    ' input, at the finest depth the raster field takes.
                     _Fundpunkt.SetNewFundpunkt(_Minutenfeld.Centroid.X, _Minutenfeld.Centroid.Y, 4258)
-                    _Raster = CStr(_Fundpunkt.TK25RasterValue(clsFundpunkt.TK25Output.TK25MinutenRaster))
+                    _Raster = CStr(_Fundpunkt.TK25RasterValue(Me.txtTK25Raster.MaxLength))
 
                 ElseIf optTK25RasterQuadrant.Checked = True Then
 
@@ -228,7 +228,7 @@ Partial Public Class frmAssiKoordinaten
                 End If
 
                 Dim RasterItem As clsRasterItem
-                If _RasterLAEA Is Nothing Then _RasterLAEA = New clsRaster(clsRaster.eRasterType.LAEA, 0, 0, 0, 0)
+                If _RasterLAEA Is Nothing Then _RasterLAEA = New clsRaster(clsRaster.eRasterType.Germany_ETRS_LAEA_10_WGS84, 0, 0, 0, 0)
 
                 RasterItem = _RasterLAEA.GetRasterItemByValue(_LAEAValue)
 
@@ -424,13 +424,13 @@ Partial Public Class frmAssiKoordinaten
             Me.txtTK25Raster.Value = ""
         End If
     End Sub
-    Private Sub txtRaster_ValueChanged()
+    Private Sub txtRaster_ValueChanged() Handles txtRaster.ValueChanged
         If _IsLoading = True Then Exit Sub
         If Me.txtTK25Raster.Value <> "" Then
             Me.cboTK25MTBQ.Value = CStr(0)
         End If
     End Sub
-    Private Sub cboEPSG1_EPSGChanged()
+    Private Sub cboEPSG1_EPSGChanged() Handles cboEPSG1.EPSGChanged
         RefreshForm()
     End Sub
     Private Sub frmAssiKoordinaten_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
@@ -441,7 +441,7 @@ Partial Public Class frmAssiKoordinaten
     ''' Fills the sheet list on demand. The typed value is read first and written back after the
     ''' list is built. If building fails, the field falls back to free text without list checking.
     ''' </summary>
-    Private Sub txtTK25MTB_ButtonClick()
+    Private Sub txtTK25MTB_ButtonClick() Handles txtTK25MTB.ButtonClick
 
         Try
             Dim Blatt As clsRasterItem
@@ -450,7 +450,7 @@ Partial Public Class frmAssiKoordinaten
 
             Me.Cursor = Cursors.WaitCursor
 
-            If _RasterTK25 Is Nothing Then _RasterTK25 = New clsRaster(clsRaster.eRasterType.TK25, 0, 0, 0, 0)
+            If _RasterTK25 Is Nothing Then _RasterTK25 = New clsRaster(clsRaster.eRasterType.Germany_TK_25, 0, 0, 0, 0)
             For i = 0 To _RasterTK25.NumRaster - 1
                 Blatt = _RasterTK25.GetRasterByID(i)
                 If Blatt.Value <> "" And Blatt.Name <> "" Then
@@ -478,14 +478,14 @@ Partial Public Class frmAssiKoordinaten
     ''' <summary>
     ''' Works like the sheet list, for the LAEA grid. The typed value is not written back here.
     ''' </summary>
-    Private Sub txtLAEAValue_ButtonClick()
+    Private Sub txtLAEAValue_ButtonClick() Handles txtLAEAValue.ButtonClick
 
         Try
             Dim Blatt As clsRasterItem
             Dim i As Integer
             Me.Cursor = Cursors.WaitCursor
 
-            If _RasterLAEA Is Nothing Then _RasterLAEA = New clsRaster(clsRaster.eRasterType.LAEA, 0, 0, 0, 0)
+            If _RasterLAEA Is Nothing Then _RasterLAEA = New clsRaster(clsRaster.eRasterType.Germany_ETRS_LAEA_10_WGS84, 0, 0, 0, 0)
             For i = 0 To _RasterLAEA.NumRaster - 1
                 Blatt = _RasterLAEA.GetRasterByID(i)
                 If Blatt.Value <> "" And Blatt.Name <> "" Then
@@ -551,7 +551,7 @@ Partial Public Class frmAssiKoordinaten
         End Try
 
     End Sub
-    Private Sub txtUserRasterFile_ButtonClick()
+    Private Sub txtUserRasterFile_ButtonClick() Handles txtUserRasterFile.ButtonClick
 
         Dim reg As New NORNERIO.Standard.BaseClasses.clsRegistry
         Dim openFD As New OpenFileDialog
@@ -590,29 +590,29 @@ Partial Public Class frmAssiKoordinaten
     ''' <summary>
     ''' Editing a field checks its option button, so Finish reads the field edited last.
     ''' </summary>
-    Private Sub cboTK25MTBQ_ValueChanged()
+    Private Sub cboTK25MTBQ_ValueChanged() Handles cboTK25MTBQ.ValueChanged
         optTK25RasterQuadrant.Checked = True
     End Sub
-    Private Sub txtTK25Raster_ValueChanged()
+    Private Sub txtTK25Raster_ValueChanged() Handles txtTK25Raster.ValueChanged
         optTK25RasterRaster.Checked = True
     End Sub
-    Private Sub cboTK25MinutenRaster_ValueChanged()
+    Private Sub cboTK25MinutenRaster_ValueChanged() Handles cboTK25MinutenRaster.ValueChanged, cboTK25MinutenRasterModus.ValueChanged, cboTK25MinutenrasterMTBQ.ValueChanged
         optTK25RasterMinutenraster.Checked = True
     End Sub
 
     ''' <summary>
     ''' The same rule applies to the LAEA and user grid fields.
     ''' </summary>
-    Private Sub cboLAEAQuadrant_ValueChanged()
+    Private Sub cboLAEAQuadrant_ValueChanged() Handles cboLAEAQuadrant.ValueChanged
         optLAEARasterQuadrant.Checked = True
     End Sub
-    Private Sub txtLAEARaster_ValueChanged()
+    Private Sub txtLAEARaster_ValueChanged() Handles txtLAEARaster.ValueChanged
         optLAEARasterRaster.Checked = True
     End Sub
-    Private Sub cboUserRasterQuadrant_ValueChanged()
+    Private Sub cboUserRasterQuadrant_ValueChanged() Handles cboUserRasterQuadrant.ValueChanged
         optUserRasterQuadrant.Checked = True
     End Sub
-    Private Sub txtUserRasterRaster_ValueChanged()
+    Private Sub txtUserRasterRaster_ValueChanged() Handles txtUserRasterRaster.ValueChanged
         optUserRasterRaster.Checked = True
     End Sub
 

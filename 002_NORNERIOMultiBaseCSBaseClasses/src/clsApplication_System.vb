@@ -91,6 +91,12 @@ Public Class clsApplication_System
     Public Property MapMode As Integer = 0
     Public Property MenuColor As Integer = 0
     Public Property MainWindow As IWin32Window = Nothing
+    ''' <summary>Window handle of MainWindow, the owner of progress windows (0 without a main window).</summary>
+    Public ReadOnly Property hwnd As Integer
+        Get
+            Return If(MainWindow Is Nothing, 0, MainWindow.Handle.ToInt32)
+        End Get
+    End Property
     ''' <summary>The application-wide Krypton palette manager the forms take over.</summary>
     Public Property KryptonManager As New ComponentFactory.Krypton.Toolkit.KryptonManager
     Public Property SystemErrors As String = ""

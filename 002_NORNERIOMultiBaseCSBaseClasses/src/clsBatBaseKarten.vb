@@ -6,7 +6,7 @@ Imports NORNERIO.Standard.GIS
 
 Public Class clsBatBaseKarten
 #Region "Membervariablen"
-  Private _Func As New clsFunctions
+  Private _Func As New NORNERIO.Standard.GIS.clsFunctions
   Private _App As New clsApplication
   Private _FileName As String = ""
   Private _PDF As clsBatBasePDF = Nothing

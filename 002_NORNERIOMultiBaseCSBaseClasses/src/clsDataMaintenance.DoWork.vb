@@ -99,8 +99,9 @@ Partial Public Class clsDataMaintenance
             Case eWorkItems.FillErfassungsnamen : Return DoWork_FillErfassungsnamen()
             Case eWorkItems.SetPicturePathDatabase : Return CBool(DoWork_SetPicturePathDatabase())
             Case eWorkItems.ShowApplicationConfigItems : Return CBool(DoWork_ShowApplicationConfigItems())
+            Case eWorkItems.BatBase_KorrekturInformationen : Return DoWork_BatBase_KorrekturInformationen()
+            Case eWorkItems.BirdBase_KorrekturInformationen : Return DoWork_BirdBase_KorrekturInformationen()
             Case Else
-                ' BatBase/BirdBase_KorrekturInformationen (their file is not in the build),
                 ' AfterImportDataBase and ClearLastDataBases have no step.
                 Return False
         End Select

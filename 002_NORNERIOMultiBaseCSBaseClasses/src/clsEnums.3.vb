@@ -243,6 +243,9 @@ Partial Public Class clsEnums
         Entwickler_ACCESS_Runtime = 10
         ''' <summary>The version without a map, below every product type: a type above it has the map.</summary>
         OhneKarte = 1
+        ''' <summary>The document and web editions, which offer spreadsheets only in the universal import.</summary>
+        Docs = 1100
+        BaseWebFX = 1200
     End Enum
 
     ''' <summary>

@@ -401,7 +401,7 @@ Public Class clsFFHLRTSummaryPDF
       i += 1
     End If
 
-    If Ort.Ort.Details.GetWertText(clsEnums.eDBColumns.Lagebeschreibung).Trim <> "" Then
+    If Ort.Ort.Details.GetWertText(clsEnums.eDetail.FFHBfN_Lagebeschreibung).Trim <> "" Then
       i += 1
     End If
 
@@ -472,7 +472,7 @@ Public Class clsFFHLRTSummaryPDF
         j += 1
       End If
 
-      If Ort.Ort.Details.GetWertText(clsEnums.eDBColumns.Lagebeschreibung).Trim <> "" Then
+      If Ort.Ort.Details.GetWertText(clsEnums.eDetail.FFHBfN_Lagebeschreibung).Trim <> "" Then
         oPara = DirectCast(iTable(j, 0), Syncfusion.DocIO.DLS.WTextBody).AddParagraph
         oTextPart = oPara.AppendText("Lagebeschreibung:")
         oTextPart.CharacterFormat.FontName = "Calibri"
@@ -481,7 +481,7 @@ Public Class clsFFHLRTSummaryPDF
         iTable(j, 0).Width = 150.0!
 
         oPara = DirectCast(iTable(j, 1), Syncfusion.DocIO.DLS.WTextBody).AddParagraph
-        oTextPart = oPara.AppendText(Ort.Ort.Details.GetWertText(clsEnums.eDBColumns.Lagebeschreibung).Trim)
+        oTextPart = oPara.AppendText(Ort.Ort.Details.GetWertText(clsEnums.eDetail.FFHBfN_Lagebeschreibung).Trim)
         oTextPart.CharacterFormat.FontName = "Calibri"
         oTextPart.CharacterFormat.FontSize = 10
         oTextPart.CharacterFormat.Bold = False

@@ -295,7 +295,7 @@ Public Class clsFFHRegistrationFormPDF
         Dim oT As WTable
         Dim oPic As WPicture
         '----------------------------------------------
-        Dim sbTMP As New Text.StringBuilder
+        Dim sbTMP As New System.Text.StringBuilder
         Dim oDS As Data.DataSet
         Dim oGeoRefImage As clsGeoRefImage
         Dim bIm As Image
@@ -638,7 +638,7 @@ Public Class clsFFHRegistrationFormPDF
         Dim oPic As WPicture
         Dim dt As DataTable
         '----------------------------------------------
-        Dim sbTMP As New Text.StringBuilder
+        Dim sbTMP As New System.Text.StringBuilder
         Dim iCountTableItem As Integer = 0
         Dim iAktuelle_Zeile As Integer = 0
         Dim bIsOK As Boolean = False

@@ -51,7 +51,7 @@ Public Class clsHabidesDerogation
 	''' </summary>
 	Public Function AddID_Art(ByVal ID_Art As Integer) As Boolean
 		If ID_Art = 0 Then Return False
-		If Func.IsIgnoriertArt(ID_Art) Then Return False
+		If Func.IsNichtKartiert(ID_Art) Then Return False
 		If Func.IsNegativNachweis(ID_Art) Then Return False
 		If Not SpeciesIDArt.Contains(ID_Art) Then
 			SpeciesIDArt.Add(ID_Art)

@@ -146,7 +146,8 @@ Public Class clsMonitoringDaten
         ' tblDaten.ID_AddIn when a data GUID exists. A lookup result of 0 or NULL keeps the
         ' current type.
         Select Case _ID_MonitoringTyp
-            Case clsEnums.eAddInType.Excavation, clsEnums.eAddInType.Task
+            ' set aside: eAddInType has no Excavation or Task in this version (types of another program)
+            'Case clsEnums.eAddInType.Excavation, clsEnums.eAddInType.Task
 
             Case Else
                 If Standard.Components.clsGlobalFunctions.GUID_Empty(GUID_Daten) = False Then
@@ -214,7 +215,7 @@ Public Class clsMonitoringDaten
             End If
 
             Select Case CType(Standard.Components.clsGlobalFunctions.NZ(objROW("ID_Datentyp"), 0), clsEnums.eMonitoringDataType)
-                Case clsEnums.eMonitoringDataType.Auswahlliste_Mehrfach, clsEnums.eMonitoringDataType.Auswahlliste_Mehrfach_Bemerkung_Zahl, clsEnums.eMonitoringDataType.Linked_Table_Checkbox, clsEnums.eMonitoringDataType.Extended_Plot_Riparian_Strip
+                Case clsEnums.eMonitoringDataType.Auswahlliste_Mehrfach, clsEnums.eMonitoringDataType.Auswahlliste_Mehrfach_Bemerkung_Zahl, clsEnums.eMonitoringDataType.Auswahlliste_Mehrfach, clsEnums.eMonitoringDataType.Extended_Wolf_GangArt
                     ' For multi-select types, the first row of a parameter in ID_Sort order gets
                     ' CanAdd=1. Each further row of the same parameter gets CanDelete=1. Example:
                     ' three stored values for one parameter give add, delete, delete.
@@ -299,14 +300,14 @@ Public Class clsMonitoringDaten
         ' Both loops run backwards so RemoveAt keeps the remaining indexes valid.
         For iTMP = _DataTable.Rows.Count - 1 To 0 Step -1
             iTmpDataType = Standard.Components.clsGlobalFunctions.NZ(_DataTable.Rows(iTMP).Item("ID_Datentyp"), 0)
-            If iTmpDataType = clsEnums.eMonitoringDataType.Extended_Plot_Riparian_Strip Then
+            If iTmpDataType = clsEnums.eMonitoringDataType.Extended_Wolf_GangArt Then
                 _DataTable.Rows.RemoveAt(iTMP)
             End If
         Next iTMP
 
         For iTMP = _DataTableExtended.Rows.Count - 1 To 0 Step -1
             iTmpDataType = Standard.Components.clsGlobalFunctions.NZ(_DataTableExtended.Rows(iTMP).Item("ID_Datentyp"), 0)
-            If iTmpDataType <> clsEnums.eMonitoringDataType.Extended_Plot_Riparian_Strip Then
+            If iTmpDataType <> clsEnums.eMonitoringDataType.Extended_Wolf_GangArt Then
                 _DataTableExtended.Rows.RemoveAt(iTMP)
             End If
         Next iTMP

@@ -387,7 +387,7 @@ Public Class clsQuartierbogenPDF
     oTable(1, 2).Width = 0
     oTable.ApplyHorizontalMerge(1, 1, 2)
 
-    Wert = _App.NetObjects.Functions.GetFundpunktText(_App, Me.Ort.xWGS84, Me.Ort.yWGS84)
+    Wert = _App.NetObjects.Functions.GetKoordinatenText(_App, Me.Ort.xWGS84, Me.Ort.yWGS84, _App.Optionen.ViewSettings.Notation, False)
     AddCellText(oTable, "Koordinate", 2, 0, iWidth_Col1, 10)
     AddCellText(oTable, Wert, 2, 1, iWidth_Total - iWidth_Col1 - 4, 10)
     oTable(2, 2).Width = 0
@@ -798,7 +798,7 @@ Public Class clsQuartierbogenPDF
   End Sub
 
   Private Sub AddContentEx_Images(ByRef oSection As WSection)
-    Dim sb As New Text.StringBuilder
+    Dim sb As New System.Text.StringBuilder
     Dim oPar As IWParagraph
     Dim oPar2 As IWParagraph
     Dim oText As IWTextRange
@@ -855,7 +855,7 @@ Public Class clsQuartierbogenPDF
       ' When the file exists, the full image is scaled to 10.8 cm inside the 11 cm cell with its
       ' aspect ratio kept. Otherwise the thumbnail is placed at its own size.
       If File.FileExistsIntern = True Then
-        oPic = CType(oPar2.AppendPicture(File.Image), WPicture)
+        oPic = CType(oPar2.AppendPicture(Image.FromFile(File.FilePathIntern)), WPicture)
         oPic.LockAspectRatio = True
         oPic.Width = GetWidthFromCm(10.8)
       Else
@@ -900,7 +900,7 @@ Public Class clsQuartierbogenPDF
     Dim oText As IWTextRange
     Dim iLoop As Integer = 0
     Dim FieldValue As String = ""
-    Dim sb As New Text.StringBuilder
+    Dim sb As New System.Text.StringBuilder
     Dim FontSize As Integer = 10
 
     ' The LEFT JOIN keeps timeline entries without a type, which then print a blank type. With

@@ -1,3 +1,4 @@
+﻿Imports clsEnums = NORNERIO.MultiBaseCS.BaseClasses.clsEnums
 Imports System.Text
 Imports NORNERIO.Standard.Components
 Imports NORNERIO.Standard.RessourcenFiles
@@ -31,7 +32,7 @@ Partial Public Class ctlAnalysis
 
         ' In MapControl mode an empty GUID list is allowed and leads to the unfiltered query over
         ' all of tblDaten.
-        If _GUIDs.Count = 0 And _DataSourceMode <> clsEnums.eDataSourceMode.MapControl Then
+        If _GUIDs.Count = 0 And _DataSourceMode <> clsEnums.eDataSourceMode.DataBase Then
             SetError("Es sind keine Daten für die Auswertung vorhanden.")
             Return False
         End If

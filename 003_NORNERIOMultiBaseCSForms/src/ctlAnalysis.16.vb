@@ -1,4 +1,4 @@
-#Region "Imports"
+﻿#Region "Imports"
 
 Imports System.ServiceProcess
 Imports System.Text
@@ -238,22 +238,22 @@ Partial Public Class ctlAnalysis
             ' a sheet lies 60 % inside and one of its quadrants fully inside. Observations in
             ' such a quadrant are still dropped below, because the sheet test comes first.
             Select Case Rasterfrequenz_IntersectsMode
-                Case eRasterfrequenzIntersectsMode.MTBBelegteQuartaleUmschlossen
+                Case eRasterfrequenzIntersectsMode.Intersects_100
                     If geomBL.Contains(tkItem.Polygon) Then
                         lstIntersectingMTBs.Add(strMTBQ)
                     End If
-                Case eRasterfrequenzIntersectsMode.MTBBelegteQuartale75Prozent
+                Case eRasterfrequenzIntersectsMode.Intersects_75
                     ' This is the share of the sheet area that lies inside the state. Example:
                     ' sheet area 100 with overlap 80 gives 0.8, which passes 75 %, 50 % and 25
                     ' %; overlap 40 gives 0.4 and passes only 25 %.
                     If geomBL.Intersection(tkItem.Polygon).Area / tkItem.Polygon.Area >= 0.75 Then
                         lstIntersectingMTBs.Add(strMTBQ)
                     End If
-                Case eRasterfrequenzIntersectsMode.MTBBelegteQuartale50Prozent
+                Case eRasterfrequenzIntersectsMode.Intersects_50
                     If geomBL.Intersection(tkItem.Polygon).Area / tkItem.Polygon.Area >= 0.5 Then
                         lstIntersectingMTBs.Add(strMTBQ)
                     End If
-                Case eRasterfrequenzIntersectsMode.MTBBelegteQuartale25Prozent
+                Case eRasterfrequenzIntersectsMode.Intersects_25
                     If geomBL.Intersection(tkItem.Polygon).Area / tkItem.Polygon.Area >= 0.25 Then
                         lstIntersectingMTBs.Add(strMTBQ)
                     End If
@@ -281,20 +281,20 @@ Partial Public Class ctlAnalysis
                     ' matched against below.
                     polyMTBQ = tkItem.ChildPolygon(intQ)
                     Select Case Rasterfrequenz_IntersectsMode
-                        Case eRasterfrequenzIntersectsMode.MTBBelegteQuartaleUmschlossen
+                        Case eRasterfrequenzIntersectsMode.Intersects_100
                             If geomBL.Contains(polyMTBQ) Then
                                 lstIntersectingMTBQs.Add(strMTBQ & "-" & CStr(intQ))
                             End If
-                        Case eRasterfrequenzIntersectsMode.MTBBelegteQuartale75Prozent
+                        Case eRasterfrequenzIntersectsMode.Intersects_75
                             ' Same area share as for sheets, taken per quadrant.
                             If geomBL.Intersection(polyMTBQ).Area / polyMTBQ.Area >= 0.75 Then
                                 lstIntersectingMTBQs.Add(strMTBQ & "-" & CStr(intQ))
                             End If
-                        Case eRasterfrequenzIntersectsMode.MTBBelegteQuartale50Prozent
+                        Case eRasterfrequenzIntersectsMode.Intersects_50
                             If geomBL.Intersection(polyMTBQ).Area / polyMTBQ.Area >= 0.5 Then
                                 lstIntersectingMTBQs.Add(strMTBQ & "-" & CStr(intQ))
                             End If
-                        Case eRasterfrequenzIntersectsMode.MTBBelegteQuartale25Prozent
+                        Case eRasterfrequenzIntersectsMode.Intersects_25
                             If geomBL.Intersection(polyMTBQ).Area / polyMTBQ.Area >= 0.25 Then
                                 lstIntersectingMTBQs.Add(strMTBQ & "-" & CStr(intQ))
                             End If

@@ -1,4 +1,4 @@
-Imports System.ComponentModel
+﻿Imports System.ComponentModel
 Imports Syncfusion.Windows.Forms.Grid.Grouping
 Imports NORNERIO.Standard.Components.clsGlobalFunctions
 Imports System.Collections
@@ -133,7 +133,7 @@ Partial Public Class ctlAnalysis
   Private Function Analysis_Benutzer() As Boolean
 
     Select Case _App.Database.DBMS
-      Case eDBMS.SQLServer, eDBMS.PostgreSQL
+      Case eDBMS.eSQLServer, eDBMS.ePostGreSQL
       Case Else
         SetError("Diese Auswertung kann mit dieser Datenbank nicht erstellt werden.")
         Return False
@@ -265,7 +265,7 @@ Partial Public Class ctlAnalysis
   Private Function Analysis_Biberrevierliste() As Boolean
 
     Select Case _App.Database.DBMS
-      Case eDBMS.SQLServer, eDBMS.PostgreSQL
+      Case eDBMS.eSQLServer, eDBMS.ePostGreSQL
       Case Else
         SetError("Diese Auswertung kann mit dieser Datenbank nicht erstellt werden.")
         Return False

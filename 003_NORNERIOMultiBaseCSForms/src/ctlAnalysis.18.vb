@@ -1,3 +1,4 @@
+﻿Imports clsFunctions = NORNERIO.Standard.GIS.clsFunctions
 Imports NORNERIO.MultiBaseCS.BaseClasses
 Imports NORNERIO.Standard.BaseClasses.Enums
 Imports NORNERIO.Standard.Components
@@ -45,7 +46,7 @@ Partial Public Class ctlAnalysis
         ' Only these three systems are supported. Exit Function here and in the checks below
         ' returns False, the default of a Boolean function.
         Select Case _App.Database.DBMS
-            Case eDBMS.SQLClient, eDBMS.SQLite, eDBMS.PostgreSQL
+            Case eDBMS.eSQLServer, eDBMS.ePostGreSQL
             Case Else
                 SetError("Diese Auswertung kann mit dieser Datenbank nicht erstellt werden.")
                 _WorkState = eWorkState.NoWork

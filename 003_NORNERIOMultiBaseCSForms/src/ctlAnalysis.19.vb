@@ -1,4 +1,4 @@
-Imports System.ComponentModel
+﻿Imports System.ComponentModel
 Imports System.Data.OleDb
 Imports NORNERIO.Standard.Components
 Imports NORNERIO.Standard.Components.Forms
@@ -284,7 +284,7 @@ Partial Public Class ctlAnalysis
                     If Index = 0 Then
                         DataColumn.HeaderText = "Anzahl (ohne Einheit)"
                     Else
-                        DataColumn.HeaderText = "Anzahl (" & _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Definition_Einheit, Index.ToString, clsEnums.eSprache.Deutsch) & ")"
+                        DataColumn.HeaderText = "Anzahl (" & _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Einheit, Index.ToString, clsEnums.eSprache.German) & ")"
                     End If
                 End If
             Next

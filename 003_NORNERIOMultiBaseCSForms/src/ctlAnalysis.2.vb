@@ -1,4 +1,4 @@
-Imports NORNERIO.MultiBaseCS.BaseClasses.clsOrt.eGebietsliste
+﻿Imports NORNERIO.MultiBaseCS.BaseClasses.clsOrt.eGebietsliste
 Imports NORNERIO.MultiBaseCS.BaseClasses.clsEnums
 Imports NORNERIO.MultiBaseCS.BaseClasses.clsListBook
 Imports NORNERIO.MultiBaseCS.DataRetrieval
@@ -36,16 +36,18 @@ Partial Public Class ctlAnalysis
 
     Public Property ErrorsTableJoined As DataTable
 
-    Private _CheckData As clsCheck_MBCS.udtCheckData
+    ' set aside: clsCheck_MBCS (005) is not in the build
+'    Private _CheckData As clsCheck_MBCS.udtCheckData
 
-    Public Property CheckData As clsCheck_MBCS.udtCheckData
-        Get
-            Return _CheckData
-        End Get
-        Set(value As clsCheck_MBCS.udtCheckData)
-            _CheckData = value
-        End Set
-    End Property
+    ' set aside: clsCheck_MBCS (005) is not in the build
+'    Public Property CheckData As clsCheck_MBCS.udtCheckData
+'        Get
+'            Return _CheckData
+'        End Get
+'        Set(value As clsCheck_MBCS.udtCheckData)
+'            _CheckData = value
+'        End Set
+'    End Property
 
 #End Region
 
@@ -150,14 +152,15 @@ Partial Public Class ctlAnalysis
         End Get
     End Property
 
-    Property GroupListFields As clsGroupList.udtGroupListFields
-        Get
-            Return _GroupListFields
-        End Get
-        Set(value As clsGroupList.udtGroupListFields)
-            _GroupListFields = value
-        End Set
-    End Property
+    ' set aside: clsGroupList (002 clsGroupList.vb) is not in the build
+'    Property GroupListFields As clsGroupList.udtGroupListFields
+'        Get
+'            Return _GroupListFields
+'        End Get
+'        Set(value As clsGroupList.udtGroupListFields)
+'            _GroupListFields = value
+'        End Set
+'    End Property
 
     ReadOnly Property IsShowErrors() As Boolean
         Get
@@ -222,7 +225,7 @@ Partial Public Class ctlAnalysis
         End Get
     End Property
 
-    Private _AnalysisTypeBatBase As eAnalysisTypeBatBase = eAnalysisTypeBatBase.Beobachtungen
+    Private _AnalysisTypeBatBase As eAnalysisTypeBatBase = eAnalysisTypeBatBase.Nicht_Festgelegt
 
     ReadOnly Property AnalysisTypeBatBase() As eAnalysisTypeBatBase
         Get
@@ -238,7 +241,7 @@ Partial Public Class ctlAnalysis
     ''' </summary>
     Private _ShowProgress As Boolean = True   ' Fortschrittsbalken zeigen
     Private _WorkState As eWorkState = ctlAnalysis.eWorkState.NoWork
-    Private _DataSourceMode As eDataSourceMode = eDataSourceMode.None
+    Private _DataSourceMode As eDataSourceMode
 
     Private _ShowControl As Boolean = False
     Private _HasChart As Boolean = False
@@ -249,9 +252,9 @@ Partial Public Class ctlAnalysis
     Private _BatBase_Zeitraum_Artensteckbrief As Boolean = False
     Private _BatBase_UseAllDataFromRingnummer As Boolean = True
 
-    Private _BatBase_Zeitraum_ModusBeriWF As eBatBaseZeitraumModusBeriWF = eBatBaseZeitraumModusBeriWF.Zeitraum
-    Private _BatBase_Zeitraum_Beringung As eBatBaseZeitraum = eBatBaseZeitraum.None
-    Private _BatBase_Zeitraum_Wiederfund As eBatBaseZeitraum = eBatBaseZeitraum.None
+    Private _BatBase_Zeitraum_ModusBeriWF As eBatBaseZeitraumModusBeriWF
+    Private _BatBase_Zeitraum_Beringung As eBatBaseZeitraum
+    Private _BatBase_Zeitraum_Wiederfund As eBatBaseZeitraum
     Private _BatBase_Zeitraeume As New List(Of String)
     Private _BatBase_Bundeslaender As New List(Of Integer)
     Private _BatBase_StartJahr As Integer = 0
@@ -292,8 +295,8 @@ Partial Public Class ctlAnalysis
     Private _Biber_UsePreYears As Boolean = False
 
 
-    Private _RangeList_Raster As eRasterType = eRasterType.R10000
-    Private _RangeList_RasterGenauigkeit As eToleranz = eToleranz.eG1000
+    Private _RangeList_Raster As eRasterType = eRasterType.LAEA10
+    Private _RangeList_RasterGenauigkeit As eToleranz = eToleranz.genau_500_bis_1000_m
     Private _RangeList_Bundesland As eBundeslaender = eBundeslaender.Deutschland
 
 
@@ -313,11 +316,11 @@ Partial Public Class ctlAnalysis
     Private _HeightShowHeigher As Boolean = True
 
     ''' <summary>
-    ''' Initialised by auto-property defaults, so it holds Intersects and Synchronisiert until
+    ''' Initialised by auto-property defaults, so it holds Intersects (and SPA mode 0) until
     ''' the caller sets otherwise.
     ''' </summary>
     Property Rasterfrequenz_IntersectsMode As eRasterfrequenzIntersectsMode = eRasterfrequenzIntersectsMode.Intersects
-    Property SPAAuswertung_Modus As eSPAAuswertungModus = eSPAAuswertungModus.Synchronisiert
+    Property SPAAuswertung_Modus As eSPAAuswertungModus
     Property SPAGUID_Herkunft As String = ""
 
     Private _Ringnummer_Data As New Hashtable
@@ -348,7 +351,7 @@ Partial Public Class ctlAnalysis
 
         ' Starts as a fresh instance so GroupListFields has a value before any caller sets
         ' one.
-        _GroupListFields = New clsGroupList.udtGroupListFields
+        ' set aside: clsGroupList (002 clsGroupList.vb) is not in the build: _GroupListFields = New clsGroupList.udtGroupListFields
     End Sub
 
     ' Anwendung initialisieren
@@ -632,31 +635,41 @@ Partial Public Class ctlAnalysis
     Public ReadOnly Property CanWorkDataBaseWithoutGUIDs(ByVal Type As eAnalysisType) As Boolean
         Get
             Select Case Type
-                Case eAnalysisType.BaseXOrt
+                ' set aside: no eAnalysisType.BaseXOrt in this version
+'                Case eAnalysisType.BaseXOrt
+'                    Return True
+                ' set aside: no eAnalysisType.XBase in this version
+'                Case eAnalysisType.XBase
+'                    Return True
+                ' set aside: no eAnalysisType.BaseXMehrereZeitraeume in this version
+'                Case eAnalysisType.BaseXMehrereZeitraeume
+'                    Return True
+                ' set aside: no eAnalysisType.BaseXZeitschiene in this version
+'                Case eAnalysisType.BaseXZeitschiene
+'                    Return True
+                ' set aside: no eAnalysisType.GebietslisteXZeitschiene in this version
+'                Case eAnalysisType.GebietslisteXZeitschiene
+'                    Return True
+                ' set aside: no eAnalysisType.GUIDPoint in this version
+'                Case eAnalysisType.GUIDPoint
+'                    Return True
+                ' set aside: no eAnalysisType.Ortsliste in this version
+'                Case eAnalysisType.Ortsliste
+'                    Return True
+                ' set aside: no eAnalysisType.Shapeliste in this version
+'                Case eAnalysisType.Shapeliste
+'                    Return True
+                ' set aside: no eAnalysisType.SPANachDatum in this version
+'                Case eAnalysisType.SPANachDatum
+'                    Return True
+                ' set aside: no eAnalysisType.ExtremeWerte in this version
+'                Case eAnalysisType.ExtremeWerte
+'                    Return True
+                Case eAnalysisType.WolfRasterliste
                     Return True
-                Case eAnalysisType.XBase
+                Case eAnalysisType.Wolf
                     Return True
-                Case eAnalysisType.BaseXMehrereZeitraeume
-                    Return True
-                Case eAnalysisType.BaseXZeitschiene
-                    Return True
-                Case eAnalysisType.GebietslisteXZeitschiene
-                    Return True
-                Case eAnalysisType.GUIDPoint
-                    Return True
-                Case eAnalysisType.Ortsliste
-                    Return True
-                Case eAnalysisType.Shapeliste
-                    Return True
-                Case eAnalysisType.SPANachDatum
-                    Return True
-                Case eAnalysisType.ExtremeWerte
-                    Return True
-                Case eAnalysisType.Rasterliste
-                    Return True
-                Case eAnalysisType.WolfAnalyse
-                    Return True
-                Case eAnalysisType.Biberliste
+                Case eAnalysisType.Biberrevierliste
                     Return True
                 Case Else
                     Return False

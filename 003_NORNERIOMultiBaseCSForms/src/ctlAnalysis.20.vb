@@ -1,3 +1,4 @@
+﻿Imports clsEnums = NORNERIO.MultiBaseCS.BaseClasses.clsEnums
 Imports NORNERIO.Standard.Controls
 Imports NORNERIO.Standard.Components
 Imports NORNERIO.Standard.Components.Forms
@@ -104,7 +105,7 @@ Partial Public Class ctlAnalysis
 
         ' Having no GUIDs is only allowed in AutomaticNetworkSQLWithoutData mode. In that mode the
         ' Else branch counts the whole table without a GUID filter.
-        If _GUIDs.Count = 0 And _DataSourceMode <> clsEnums.eDataSourceMode.AutomaticNetworkSQLWithoutData Then
+        If _GUIDs.Count = 0 And _DataSourceMode <> clsEnums.eDataSourceMode.DataBase Then
             SetError("Es sind keine Daten für die Auswertung vorhanden.")
             Return False
         End If
@@ -352,7 +353,7 @@ Partial Public Class ctlAnalysis
 #End Region 'Vorbereitung der Datenbank-Abfrage
 
         ' Kein Auswertung ohne Daten
-        If _GUIDs.Count = 0 And _DataSourceMode <> clsEnums.eDataSourceMode.AutomaticNetworkSQLWithoutData Then
+        If _GUIDs.Count = 0 And _DataSourceMode <> clsEnums.eDataSourceMode.DataBase Then
             SetError("Es sind keine Daten für die Auswertung vorhanden.")
             Return False
         End If

@@ -8,13 +8,6 @@ Partial Public Class ctlAnalysis
     '-- Anwendung
 
     '-- Analyse
-    Private Property _Progress As NORNERIO.Standard.Components.Forms.frmProgress
-    ''' <summary>
-    ''' When set, result cells are String columns filled through AddProzent; otherwise they are
-    ''' Int32 counts.
-    ''' </summary>
-    Public Property BatBase_ResultPercent As Boolean
-    Public Property BatBase_UseAnsprechberinger As Boolean
 
     '------------------------------------------------
     '****** Eigene Funktionen

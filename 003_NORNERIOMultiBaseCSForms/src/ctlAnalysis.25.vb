@@ -1,3 +1,4 @@
+Imports clsEnums = NORNERIO.MultiBaseCS.BaseClasses.clsEnums
 Imports NORNERIO.Standard.Components.Forms
 Imports NORNERIO.Standard.Components
 Imports NORNERIO.MultiBaseCS.BaseClasses
@@ -16,10 +17,6 @@ Partial Public Class ctlAnalysis
 
 #Region "BatBase Results"
 
-    Public Property BatBase_ResultPercent As Boolean
-    Public Property BatBase_UseAnsprechberinger As Boolean
-
-    Private Property _Progress As frmProgress
 
     ''' <summary>
     ''' Builds one grid row per bander and species, with the number of bandings in total and per

@@ -1,4 +1,4 @@
-Imports System.Transactions
+﻿Imports System.Transactions
 Imports NORNERIO.Standard.Extensions
 Imports NORNERIO.MultiBaseCS.BaseClasses.clsEnums
 Imports System.Drawing.Imaging
@@ -107,6 +107,7 @@ Partial Public Class ctlAnalysis
         NoWork
         InProgress
         CancelQuestioned
+        ErrorOccured
     End Enum
 
 

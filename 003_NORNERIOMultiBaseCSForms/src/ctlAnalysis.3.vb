@@ -1,4 +1,4 @@
-Option Explicit On
+﻿Option Explicit On
 Option Strict On
 Imports NORNERIO.Standard.Components
 Imports NORNERIO.Standard.BaseClasses
@@ -129,7 +129,7 @@ Partial Public Class ctlAnalysis
         ' The filter header shows only for error lists and submitted documents, and only when
         ' joined data is not shown.
         Select Case Me._AnalysisType
-            Case clsEnums.eAnalysisType.AGC_ErrorList, clsEnums.eAnalysisType.AGC_SubmittedDocuments
+            Case clsEnums.eAnalysisType.CheckDatabase_Extern, clsEnums.eAnalysisType.CheckDatabase_Intern
                 Me.panFilterHeader.Visible = Not IsShowJoinedData
             Case Else
                 Me.panFilterHeader.Visible = False
@@ -169,7 +169,7 @@ Partial Public Class ctlAnalysis
     ''' </summary>
     Private Sub RefreshTableProperties()
         Select Case Me._AnalysisType
-            Case clsEnums.eAnalysisType.AGC_ErrorList, clsEnums.eAnalysisType.AGC_SubmittedDocuments
+            Case clsEnums.eAnalysisType.CheckDatabase_Extern, clsEnums.eAnalysisType.CheckDatabase_Intern
                 'Original sortieren und Spalte verstecken
                 GridGroupingControl.TableDescriptor.VisibleColumns.Remove("ID_ErrorType")
                 GridGroupingControl.TableDescriptor.SortedColumns.Clear()
@@ -185,22 +185,22 @@ Partial Public Class ctlAnalysis
         ChartControl.ShowLegend = Me._App.Optionen.ChartSettings.LegendenPosition > 0
 
         Select Case Me._App.Optionen.ChartSettings.LegendenPosition
-            Case clsEnums.eLegendenPosition.Links
+            Case clsEnums.eLegendenPosition.Legende_Innen_Oben_Links
                 ChartControl.LegendPosition = Syncfusion.Windows.Forms.Chart.ChartDock.Left
                 ChartControl.LegendAlignment = Syncfusion.Windows.Forms.Chart.ChartAlignment.Near
                 ChartControl.LegendsPlacement = Syncfusion.Windows.Forms.Chart.ChartPlacement.Inside
 
-            Case clsEnums.eLegendenPosition.Rechts
+            Case clsEnums.eLegendenPosition.Legende_Innen_Oben_Rechts
                 ChartControl.LegendPosition = Syncfusion.Windows.Forms.Chart.ChartDock.Right
                 ChartControl.LegendAlignment = Syncfusion.Windows.Forms.Chart.ChartAlignment.Near
                 ChartControl.LegendsPlacement = Syncfusion.Windows.Forms.Chart.ChartPlacement.Inside
 
-            Case clsEnums.eLegendenPosition.Unten
+            Case clsEnums.eLegendenPosition.Legende_Aussen_Unten
                 ChartControl.LegendPosition = Syncfusion.Windows.Forms.Chart.ChartDock.Bottom
                 ChartControl.LegendAlignment = Syncfusion.Windows.Forms.Chart.ChartAlignment.Center
                 ChartControl.LegendsPlacement = Syncfusion.Windows.Forms.Chart.ChartPlacement.Outside
 
-            Case clsEnums.eLegendenPosition.Oben
+            Case clsEnums.eLegendenPosition.Legende_Aussen_Rechts
                 ChartControl.LegendPosition = Syncfusion.Windows.Forms.Chart.ChartDock.Right
                 ChartControl.LegendAlignment = Syncfusion.Windows.Forms.Chart.ChartAlignment.Center
                 ChartControl.LegendsPlacement = Syncfusion.Windows.Forms.Chart.ChartPlacement.Outside
@@ -224,13 +224,13 @@ Partial Public Class ctlAnalysis
         Dim seriesType As Syncfusion.Windows.Forms.Chart.ChartSeriesType = CType(Me._App.Optionen.ChartSettings.Diagrammtyp, Syncfusion.Windows.Forms.Chart.ChartSeriesType)
 
         Select Case Me._App.Optionen.ChartSettings.Diagrammtyp
-            Case clsEnums.eDiagrammTyp.Bar_Horizontal, clsEnums.eDiagrammTyp.Bar_Horizontal_Stacked
+            Case clsEnums.eDiagrammTyp.DiagrammTyp_Balken, clsEnums.eDiagrammTyp.DiagrammTyp_Balken_Gestapelt
                 'Die Achsenbeschriftung tauschen, wenn der Charttyp getauscht wird
                 If Me._ChartAusrichtung = eAusrichtung.Hoch Then swapAchsenbeschriftung = True
 
                 Me._ChartAusrichtung = eAusrichtung.Quer
 
-            Case clsEnums.eDiagrammTyp.Bar_Vertikal, clsEnums.eDiagrammTyp.Bar_Vertikal_Stacked, clsEnums.eDiagrammTyp.Pie, clsEnums.eDiagrammTyp.MultiPie
+            Case clsEnums.eDiagrammTyp.DiagrammTyp_Saeulen, clsEnums.eDiagrammTyp.DiagrammTyp_Saeulen_Gestapelt
                 'Die Achsenbeschriftung tauschen, wenn der Charttyp getauscht wird
                 If Me._ChartAusrichtung = eAusrichtung.Quer Then swapAchsenbeschriftung = True
 
@@ -238,10 +238,10 @@ Partial Public Class ctlAnalysis
 
             ' Line, stacked-100 and point types leave _ChartAusrichtung unchanged. A later bar
             ' or pie type is compared with the last bar or pie orientation.
-            Case clsEnums.eDiagrammTyp.Line_Curved
-            Case clsEnums.eDiagrammTyp.Line_Straight
-            Case clsEnums.eDiagrammTyp.Bar_Vertikal_Stacked_100
-            Case clsEnums.eDiagrammTyp.Points
+            Case clsEnums.eDiagrammTyp.DiagrammTyp_Kurve
+            Case clsEnums.eDiagrammTyp.DiagrammTyp_Linie
+            ' set aside: no such eDiagrammTyp in this version: Case clsEnums.eDiagrammTyp.Bar_Vertikal_Stacked_100
+            ' set aside: no such eDiagrammTyp in this version: Case clsEnums.eDiagrammTyp.Points
 
             Case Else
                 'nicht behandelte Typen
@@ -276,35 +276,36 @@ Partial Public Class ctlAnalysis
     ''' Shows the BatBase wizard and, only on OK, copies all of its choices into this control.
     ''' Cancelling keeps the earlier choices.
     ''' </summary>
-    Public Function ShowAssistent_BatBase() As clsEnums.eAnalysisTypeBatBase
-        Dim assistent As New Assistents.frmAssiAnalysisBatBase(_App)
+    ' set aside: 001 frmAssiAnalysisBatBase is not in the build
+'    Public Function ShowAssistent_BatBase() As clsEnums.eAnalysisTypeBatBase
+'        Dim assistent As New Assistents.frmAssiAnalysisBatBase(_App)
 
-        With assistent
-            If .ShowDialog = Windows.Forms.DialogResult.OK Then
-                Me._DataSourceMode = .DataSourceModus
-                Me._BatBase_UseAllDataFromRingnummer = .UseAllDataFromRingnummer
-                Me._BatBase_JoinWinter = .JoinWinter
-                Me._BatBase_ResultPercent = .ResultPercent
-                Me._BatBase_UseAnsprechberinger = .UseAnsprechberinger
-                Me._BatBase_Zeitraum_Artensteckbrief = .UseArtensteckbrief
-                Me._BatBase_Zeitraum_Beringung = .Zeitraum_Beringung
-                Me._BatBase_Zeitraum_Wiederfund = .Zeitraum_Wiederfund
-                Me._BatBase_Zeitraum_ModusBeriWF = .Zeitraum_ModusBeriWF
-                Me._BatBase_Zeitraum_Winter_Ende = .WinterEnde
-                Me._BatBase_Zeitraum_Winter_Start = .WinterStart
-                Me._BatBase_Zeitraeume = .Zeitraeume
-                Me._BatBase_Bundeslaender = .Bundeslaender
-                Me._BatBase_StartJahr = .StartJahr
-                Me._BatBase_EndJahr = .EndJahr
-                Me._BatBase_ShapeField = .ShapeField
-                Me._BatBase_ShapeFile = .ShapeFile
+'        With assistent
+'            If .ShowDialog = Windows.Forms.DialogResult.OK Then
+'                Me._DataSourceMode = .DataSourceModus
+'                Me._BatBase_UseAllDataFromRingnummer = .UseAllDataFromRingnummer
+'                Me._BatBase_JoinWinter = .JoinWinter
+'                Me._BatBase_ResultPercent = .ResultPercent
+'                Me._BatBase_UseAnsprechberinger = .UseAnsprechberinger
+'                Me._BatBase_Zeitraum_Artensteckbrief = .UseArtensteckbrief
+'                Me._BatBase_Zeitraum_Beringung = .Zeitraum_Beringung
+'                Me._BatBase_Zeitraum_Wiederfund = .Zeitraum_Wiederfund
+'                Me._BatBase_Zeitraum_ModusBeriWF = .Zeitraum_ModusBeriWF
+'                Me._BatBase_Zeitraum_Winter_Ende = .WinterEnde
+'                Me._BatBase_Zeitraum_Winter_Start = .WinterStart
+'                Me._BatBase_Zeitraeume = .Zeitraeume
+'                Me._BatBase_Bundeslaender = .Bundeslaender
+'                Me._BatBase_StartJahr = .StartJahr
+'                Me._BatBase_EndJahr = .EndJahr
+'                Me._BatBase_ShapeField = .ShapeField
+'                Me._BatBase_ShapeFile = .ShapeFile
 
-                Return .AnalysisType
-            End If
-        End With
+'                Return .AnalysisType
+'            End If
+'        End With
 
-        ' Nothing converts to the enum's zero value, which is what callers get on cancel.
-        Return Nothing
-    End Function
+'        ' Nothing converts to the enum's zero value, which is what callers get on cancel.
+'        Return Nothing
+'    End Function
 
 End Class

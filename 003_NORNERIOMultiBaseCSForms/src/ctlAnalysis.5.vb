@@ -1,3 +1,4 @@
+﻿Imports clsEnums = NORNERIO.MultiBaseCS.BaseClasses.clsEnums
 Imports NORNERIO.MultiBaseCS.BaseClasses
 Imports NORNERIO.MultiBaseCS.Interfaces
 Imports NORNERIO.Standard.BaseClasses
@@ -20,7 +21,7 @@ Partial Public Class ctlAnalysis
 
         Select Case oAnalysisType
 
-            Case clsEnums.eAnalysisType.CheckMBCSItems, clsEnums.eAnalysisType.CheckMBCSItemsJoined
+            Case clsEnums.eAnalysisType.CheckDatabase_Extern, clsEnums.eAnalysisType.CheckDatabase_Intern
 
                 ' The joined view has one row per record with an error count and no per-error
                 ' type, so it gets no type filter.
@@ -71,15 +72,16 @@ Partial Public Class ctlAnalysis
                         ' All, UserChecksBeobachtungen and UserChecksOrte are skipped here. The
                         ' user check types are listed per group below, and All is not offered as a
                         ' type.
-                        If oECT = clsEnums.eCheckMBCSItemType.All Then
+                        ' set aside: no eCheckMBCSItemType.All in this version
+'                        If oECT = clsEnums.eCheckMBCSItemType.All Then
+'                            Continue For
+'                        End If
+
+                        If oECT = clsEnums.eCheckMBCSItemType.UserChecks_Beobachtungen Then
                             Continue For
                         End If
 
-                        If oECT = clsEnums.eCheckMBCSItemType.UserChecksBeobachtungen Then
-                            Continue For
-                        End If
-
-                        If oECT = clsEnums.eCheckMBCSItemType.UserChecksOrte Then
+                        If oECT = clsEnums.eCheckMBCSItemType.UserChecks_Orte Then
                             Continue For
                         End If
 
@@ -100,31 +102,31 @@ Partial Public Class ctlAnalysis
                     ' User checks get one filter entry per distinct CheckGroup rather than one per
                     ' type. The entry key is "type|group", so a filter handler can split the type
                     ' number from the group name.
-                    oRowsUser = Me._ErrorsTable.Select("ID_ErrorType=" & clsEnums.eCheckMBCSItemType.UserChecksBeobachtungen)
+                    oRowsUser = Me._ErrorsTable.Select("ID_ErrorType=" & clsEnums.eCheckMBCSItemType.UserChecks_Beobachtungen)
 
                     For Each dr In oRowsUser
                         ' The duplicate check uses "type:group" with a colon, unlike the "|" in
                         ' the item key. This list serves only for de-duplication and is never
                         ' matched against the dropdown keys.
-                        If CheckGroups.Contains(CInt(clsEnums.eCheckMBCSItemType.UserChecksBeobachtungen).ToString & ":" & NZ(dr("CheckGroup"), "")) Then
+                        If CheckGroups.Contains(CInt(clsEnums.eCheckMBCSItemType.UserChecks_Beobachtungen).ToString & ":" & NZ(dr("CheckGroup"), "")) Then
                             Continue For
                         End If
 
                         ' Keys carry the type prefix, so a group name used under both
                         ' Beobachtungen and Orte produces two separate entries.
-                        CheckGroups.Add(CInt(clsEnums.eCheckMBCSItemType.UserChecksBeobachtungen).ToString & ":" & NZ(dr("CheckGroup"), ""))
-                        Me.txtFilterHeader.AddItem(CInt(clsEnums.eCheckMBCSItemType.UserChecksBeobachtungen).ToString & "|" & NZ(dr("CheckGroup"), ""), "Benutzerprüfung (Beobachtungen): " & NZ(dr("CheckGroup"), ""))
+                        CheckGroups.Add(CInt(clsEnums.eCheckMBCSItemType.UserChecks_Beobachtungen).ToString & ":" & NZ(dr("CheckGroup"), ""))
+                        Me.txtFilterHeader.AddItem(CInt(clsEnums.eCheckMBCSItemType.UserChecks_Beobachtungen).ToString & "|" & NZ(dr("CheckGroup"), ""), "Benutzerprüfung (Beobachtungen): " & NZ(dr("CheckGroup"), ""))
                     Next
 
-                    oRowsUser = Me._ErrorsTable.Select("ID_ErrorType=" & clsEnums.eCheckMBCSItemType.UserChecksOrte)
+                    oRowsUser = Me._ErrorsTable.Select("ID_ErrorType=" & clsEnums.eCheckMBCSItemType.UserChecks_Orte)
 
                     For Each dr In oRowsUser
-                        If CheckGroups.Contains(CInt(clsEnums.eCheckMBCSItemType.UserChecksOrte).ToString & ":" & NZ(dr("CheckGroup"), "")) Then
+                        If CheckGroups.Contains(CInt(clsEnums.eCheckMBCSItemType.UserChecks_Orte).ToString & ":" & NZ(dr("CheckGroup"), "")) Then
                             Continue For
                         End If
 
-                        CheckGroups.Add(CInt(clsEnums.eCheckMBCSItemType.UserChecksOrte).ToString & ":" & NZ(dr("CheckGroup"), ""))
-                        Me.txtFilterHeader.AddItem(CInt(clsEnums.eCheckMBCSItemType.UserChecksOrte).ToString & "|" & NZ(dr("CheckGroup"), ""), "Benutzerprüfung (Orte): " & NZ(dr("CheckGroup"), ""))
+                        CheckGroups.Add(CInt(clsEnums.eCheckMBCSItemType.UserChecks_Orte).ToString & ":" & NZ(dr("CheckGroup"), ""))
+                        Me.txtFilterHeader.AddItem(CInt(clsEnums.eCheckMBCSItemType.UserChecks_Orte).ToString & "|" & NZ(dr("CheckGroup"), ""), "Benutzerprüfung (Orte): " & NZ(dr("CheckGroup"), ""))
                     Next
 
                     ' CheckGroup stays in the data but is hidden, because its value already
@@ -376,7 +378,7 @@ Partial Public Class ctlAnalysis
 
             Case clsEnums.eAnalysisType.Biberbestandserfassung
 
-                Ergebnis = Analysis_Biberbestandserfassung()
+                ' set aside: ctlAnalysis_Biber_Biberbestandserfassung (needs AddProzent of ctlAnalysis.26) is not in the build: Ergebnis = Analysis_Biberbestandserfassung()
 
                 If Ergebnis = True Then
                     Me.GridGroupingControl.Visible = True
@@ -406,7 +408,7 @@ Partial Public Class ctlAnalysis
 
                 End If
 
-            Case clsEnums.eAnalysisType.Benutzer
+            Case clsEnums.eAnalysisType.Verwendete_Benutzer
 
                 Ergebnis = Analysis_Benutzer()
 
@@ -485,7 +487,7 @@ Partial Public Class ctlAnalysis
 
             Case clsEnums.eAnalysisType.GruppierteArtenliste
 
-                Ergebnis = Analysis_GruppierteArtenliste()
+                ' set aside: ctlAnalysis.15 (002 clsGroupList/clsRangeList) is not in the build: Ergebnis = Analysis_GruppierteArtenliste()
 
                 If Ergebnis = True Then
                     Me.GridGroupingControl.Visible = True
@@ -499,9 +501,9 @@ Partial Public Class ctlAnalysis
 
                 End If
 
-            Case clsEnums.eAnalysisType.RangeList
+            Case clsEnums.eAnalysisType.RangeListe
 
-                Ergebnis = Analysis_RangeList()
+                ' set aside: ctlAnalysis.15 (002 clsRangeList) is not in the build: Ergebnis = Analysis_RangeList()
 
                 If Ergebnis = True Then
                     Me.GridGroupingControl.Visible = True
@@ -515,9 +517,9 @@ Partial Public Class ctlAnalysis
 
                 End If
 
-            Case clsEnums.eAnalysisType.RangeListJahr
+            Case clsEnums.eAnalysisType.RangeListeJahr
 
-                Ergebnis = Analysis_RangeListJahr()
+                ' set aside: ctlAnalysis.14 (002 clsRangeList) is not in the build: Ergebnis = Analysis_RangeListJahr()
 
                 If Ergebnis = True Then
                     Me.GridGroupingControl.Visible = True
@@ -531,9 +533,9 @@ Partial Public Class ctlAnalysis
 
                 End If
 
-            Case clsEnums.eAnalysisType.Wolf_Nachweisarten
+            Case clsEnums.eAnalysisType.WolfNachweisarten
 
-                Ergebnis = Analysis_Wolf_Nachweisarten()
+                ' set aside: ctlAnalysis.11 is not in the build: Ergebnis = Analysis_Wolf_Nachweisarten()
 
                 If Ergebnis = True Then
                     Me.GridGroupingControl.Visible = True
@@ -546,9 +548,9 @@ Partial Public Class ctlAnalysis
                     _HasChart = False
                 End If
 
-            Case clsEnums.eAnalysisType.Wolf_Nutztierrisse
+            Case clsEnums.eAnalysisType.WolfNutztierrisse
 
-                Ergebnis = Analysis_Wolf_Nutztierrisse()
+                ' set aside: ctlAnalysis.14 is not in the build: Ergebnis = Analysis_Wolf_Nutztierrisse()
 
                 If Ergebnis = True Then
                     Me.GridGroupingControl.Visible = True
@@ -561,7 +563,7 @@ Partial Public Class ctlAnalysis
                     _HasChart = False
                 End If
 
-            Case clsEnums.eAnalysisType.Wolf_Rasterliste
+            Case clsEnums.eAnalysisType.WolfRasterliste
 
                 Ergebnis = Analysis_Wolf_Rasterliste()
 
@@ -576,9 +578,9 @@ Partial Public Class ctlAnalysis
                     _HasChart = False
                 End If
 
-            Case clsEnums.eAnalysisType.BirdBase_BeringerStatistik
+            Case clsEnums.eAnalysisType.BirdBaseBeringerStatistik
 
-                Ergebnis = Analysis_BirdBase_BeringerStatistik()
+                ' set aside: ctlAnalysis.12 is not in the build: Ergebnis = Analysis_BirdBase_BeringerStatistik()
 
                 If Ergebnis = True Then
                     Me.GridGroupingControl.Visible = True
@@ -593,7 +595,7 @@ Partial Public Class ctlAnalysis
 
             Case clsEnums.eAnalysisType.SPABrutbestandszahlen
 
-                Ergebnis = Analysis_SPABrutbestandszahlen()
+                ' set aside: ctlAnalysis.12 is not in the build: Ergebnis = Analysis_SPABrutbestandszahlen()
 
                 If Ergebnis = True Then
                     Me.GridGroupingControl.Visible = True
@@ -603,14 +605,18 @@ Partial Public Class ctlAnalysis
                     ' title empty.
                     Select Case _SPAAuswertung_Modus
 
-                        Case clsEnums.eSPAAuswertungModus.BestaendeInOrtNachDurchgaengen
-                            _Title = "Bestände in Orten nach Durchgängen"
-                        Case clsEnums.eSPAAuswertungModus.BestaendeInOrtGesamtentwicklung
-                            _Title = "Bestände in Orten, Gesamtentwicklung"
-                        Case clsEnums.eSPAAuswertungModus.BestaendeNachDurchgaengen
-                            _Title = "Gesamtentwicklung Bestände nach Durchgängen"
-                        Case clsEnums.eSPAAuswertungModus.BestaendeGesamtentwicklung
-                            _Title = "Gesamtentwicklung Bestände"
+                        ' set aside: no eSPAAuswertungModus.BestaendeInOrtNachDurchgaengen in this version
+'                        Case clsEnums.eSPAAuswertungModus.BestaendeInOrtNachDurchgaengen
+'                            _Title = "Bestände in Orten nach Durchgängen"
+                        ' set aside: no eSPAAuswertungModus.BestaendeInOrtGesamtentwicklung in this version
+'                        Case clsEnums.eSPAAuswertungModus.BestaendeInOrtGesamtentwicklung
+'                            _Title = "Bestände in Orten, Gesamtentwicklung"
+                        ' set aside: no eSPAAuswertungModus.BestaendeNachDurchgaengen in this version
+'                        Case clsEnums.eSPAAuswertungModus.BestaendeNachDurchgaengen
+'                            _Title = "Gesamtentwicklung Bestände nach Durchgängen"
+                        ' set aside: no eSPAAuswertungModus.BestaendeGesamtentwicklung in this version
+'                        Case clsEnums.eSPAAuswertungModus.BestaendeGesamtentwicklung
+'                            _Title = "Gesamtentwicklung Bestände"
                     End Select
 
                     _ShowControl = True
@@ -644,7 +650,7 @@ Partial Public Class ctlAnalysis
         ' The message is always kept in _LastErrorMsg. It is shown to the user only when
         ' _ShowErrors is set.
         If Me._ShowErrors Then
-            TaskDialogError(sErrorMsg, Me._App.Version.AppTitle)
+            MessageBox.Show(sErrorMsg, Me._App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
 
     End Sub

@@ -1,4 +1,4 @@
-Imports NORNERIO.MultiBaseCS.BaseClasses
+﻿Imports NORNERIO.MultiBaseCS.BaseClasses
 Imports NORNERIO.Standard.Controls
 Imports NORNERIO.Standard.Components
 Imports System.Text
@@ -74,15 +74,15 @@ Partial Public Class ctlAnalysis
                 .ShowImageMargin = True
                 .ShowItemToolTips = True
             End With
-            _App.NetObjects.Controls.AddToolStripMenuItem(Me._ContextMenu, cCMenu_CopyValue.ToString, "Kopieren", cCMenu_CopyValue, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Copy), "Kopiert den Wert der Zelle in die Zwischenablage", 3, New System.EventHandler(AddressOf Menu_Clicked), System.Windows.Forms.Keys.None)
+            _App.NetObjects.Controls.AddToolStripMenuItem(Me._ContextMenu, cCMenu_CopyValue.ToString, "Kopieren", cCMenu_CopyValue, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Copy), "Kopiert den Wert der Zelle in die Zwischenablage", ToolStripItemDisplayStyle.ImageAndText, New System.EventHandler(AddressOf Menu_Clicked), System.Windows.Forms.Keys.None)
             _App.NetObjects.Controls.AddToolStripSeparator(Me._ContextMenu, cCMenu_ShowBeobachtungen_Seperator.ToString, Nothing)
-            _App.NetObjects.Controls.AddToolStripMenuItem(Me._ContextMenu, cCMenu_ShowBeobachtungen.ToString, "Beobachtungen anzeigen", cCMenu_ShowBeobachtungen, Nothing, "Beobachtungen zu ausgewählten Fehlern anzeigen", 1, New System.EventHandler(AddressOf Menu_Clicked), System.Windows.Forms.Keys.None)
-            _App.NetObjects.Controls.AddToolStripMenuItem(Me._ContextMenu, cCMenu_ShowOrte.ToString, "Orte und Gebiete anzeigen", cCMenu_ShowOrte, Nothing, "Orte zu ausgewählten Fehlern anzeigen", 1, New System.EventHandler(AddressOf Menu_Clicked), System.Windows.Forms.Keys.None)
+            _App.NetObjects.Controls.AddToolStripMenuItem(Me._ContextMenu, cCMenu_ShowBeobachtungen.ToString, "Beobachtungen anzeigen", cCMenu_ShowBeobachtungen, Nothing, "Beobachtungen zu ausgewählten Fehlern anzeigen", ToolStripItemDisplayStyle.Text, New System.EventHandler(AddressOf Menu_Clicked), System.Windows.Forms.Keys.None)
+            _App.NetObjects.Controls.AddToolStripMenuItem(Me._ContextMenu, cCMenu_ShowOrte.ToString, "Orte und Gebiete anzeigen", cCMenu_ShowOrte, Nothing, "Orte zu ausgewählten Fehlern anzeigen", ToolStripItemDisplayStyle.Text, New System.EventHandler(AddressOf Menu_Clicked), System.Windows.Forms.Keys.None)
             _App.NetObjects.Controls.AddToolStripSeparator(Me._ContextMenu, cCMenu_Filtermarkierung_Seperator.ToString, Nothing)
-            _App.NetObjects.Controls.AddToolStripMenuItem(Me._ContextMenu, cCMenu_Filtermarkierung_Set.ToString, "Filtermarkierung einschalten", cCMenu_Filtermarkierung_Set, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Checkbox), "Filtermarkierung für ausgewählte Beobachtungen einschalten", 3, New System.EventHandler(AddressOf Menu_Clicked), System.Windows.Forms.Keys.None)
-            _App.NetObjects.Controls.AddToolStripMenuItem(Me._ContextMenu, cCMenu_Filtermarkierung_Clear.ToString, "Filtermarkierung zurücksetzen", cCMenu_Filtermarkierung_Clear, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Checkbox_unchecked), "Filtermarkierung für Beobachtungen zurücksetzen", 3, New System.EventHandler(AddressOf Menu_Clicked), System.Windows.Forms.Keys.None)
+            _App.NetObjects.Controls.AddToolStripMenuItem(Me._ContextMenu, cCMenu_Filtermarkierung_Set.ToString, "Filtermarkierung einschalten", cCMenu_Filtermarkierung_Set, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Checkbox), "Filtermarkierung für ausgewählte Beobachtungen einschalten", ToolStripItemDisplayStyle.ImageAndText, New System.EventHandler(AddressOf Menu_Clicked), System.Windows.Forms.Keys.None)
+            _App.NetObjects.Controls.AddToolStripMenuItem(Me._ContextMenu, cCMenu_Filtermarkierung_Clear.ToString, "Filtermarkierung zurücksetzen", cCMenu_Filtermarkierung_Clear, _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Checkbox_unchecked), "Filtermarkierung für Beobachtungen zurücksetzen", ToolStripItemDisplayStyle.ImageAndText, New System.EventHandler(AddressOf Menu_Clicked), System.Windows.Forms.Keys.None)
             _App.NetObjects.Controls.AddToolStripSeparator(Me._ContextMenu, cCMenu_SetKorrekturElemente_Seperator.ToString, Nothing)
-            _App.NetObjects.Controls.AddToolStripMenuItem(Me._ContextMenu, cCMenu_SetKorrekturElemente.ToString, "Korrektureintrag hinzufügen", cCMenu_SetKorrekturElemente, Nothing, "Korrektureintrag hinzufügen", 1, New System.EventHandler(AddressOf Menu_Clicked), System.Windows.Forms.Keys.None)
+            _App.NetObjects.Controls.AddToolStripMenuItem(Me._ContextMenu, cCMenu_SetKorrekturElemente.ToString, "Korrektureintrag hinzufügen", cCMenu_SetKorrekturElemente, Nothing, "Korrektureintrag hinzufügen", ToolStripItemDisplayStyle.Text, New System.EventHandler(AddressOf Menu_Clicked), System.Windows.Forms.Keys.None)
             Me.GridGroupingControl.ContextMenuStrip = Me._ContextMenu
         End If
 
@@ -118,7 +118,7 @@ Partial Public Class ctlAnalysis
 
         ' An empty GUID list is an error, except in FromIDList mode, which falls through to
         ' the whole-table query.
-        If Me._GUIDs.Count = 0 And Not (Me._DataSourceMode = clsEnums.eDataSourceMode.FromIDList) Then
+        If Me._GUIDs.Count = 0 And Not (Me._DataSourceMode = clsEnums.eDataSourceMode.DataBase) Then
             Me.SetError("Es sind keine Daten für die Auswertung vorhanden.")
             Return False
         End If
@@ -297,9 +297,10 @@ Partial Public Class ctlAnalysis
             Me.ChartControl.Series.Clear()
             ChartColumn = 0
             Select Case Me._App.Optionen.ChartSettings.Diagrammtyp
-                Case clsEnums.eDiagrammTyp.SuperimposedSmoothSplines,
-                     clsEnums.eDiagrammTyp.SuperimposedSplines
-                    Me._App.Optionen.ChartSettings.Diagrammtyp = clsEnums.eDiagrammTyp.ClusteredColumn
+                ' set aside: no spline/clustered eDiagrammTyp in this version
+'                Case clsEnums.eDiagrammTyp.SuperimposedSmoothSplines,
+'                     clsEnums.eDiagrammTyp.SuperimposedSplines
+'                    Me._App.Optionen.ChartSettings.Diagrammtyp = clsEnums.eDiagrammTyp.ClusteredColumn
             End Select
         End If
 

@@ -1,4 +1,4 @@
-Option Strict Off
+﻿Option Strict Off
 Option Explicit On
 
 Imports System.Drawing
@@ -52,7 +52,7 @@ Partial Public Class ctlAnalysis
 
       ' An empty GUID list is accepted only in LayerTable mode, where every dated row of tblDaten
       ' is read instead.
-      If _GUIDs.Count = 0 And _DataSourceMode <> eDataSourceMode.LayerTable Then
+      If _GUIDs.Count = 0 And _DataSourceMode <> eDataSourceMode.DataBase Then
          SetError("Es sind keine Daten für die Auswertung vorhanden.")
          Return False
       End If
@@ -261,8 +261,10 @@ Partial Public Class ctlAnalysis
          nSerie = 0
 
          Select Case _App.Optionen.ChartSettings.Diagrammtyp
-            Case eDiagrammTyp._3D_Area, eDiagrammTyp._3D_Bar
-               _App.Optionen.ChartSettings.Diagrammtyp = eDiagrammTyp.Area
+            ' set aside: no 3D/area eDiagrammTyp in this version
+' set aside: no 3D/area eDiagrammTyp in this version
+''            Case eDiagrammTyp._3D_Area, eDiagrammTyp._3D_Bar
+''               _App.Optionen.ChartSettings.Diagrammtyp = eDiagrammTyp.Area
          End Select
       End If
       ' Generic legend. It is used when nArt is 0 or less, or when the species has no display
@@ -423,7 +425,7 @@ Partial Public Class ctlAnalysis
       Dim oDate As Date
       Dim nSerie As Integer = 0
 
-      If _GUIDs.Count = 0 And _DataSourceMode <> eDataSourceMode.LayerTable Then
+      If _GUIDs.Count = 0 And _DataSourceMode <> eDataSourceMode.DataBase Then
          SetError("Es sind keine Daten für die Auswertung vorhanden.")
          Return False
       End If
@@ -614,8 +616,9 @@ Partial Public Class ctlAnalysis
          nSerie = 0
 
          Select Case _App.Optionen.ChartSettings.Diagrammtyp
-            Case eDiagrammTyp._3D_Area, eDiagrammTyp._3D_Bar
-               _App.Optionen.ChartSettings.Diagrammtyp = eDiagrammTyp.Area
+            ' set aside: no 3D/area eDiagrammTyp in this version
+'            Case eDiagrammTyp._3D_Area, eDiagrammTyp._3D_Bar
+'               _App.Optionen.ChartSettings.Diagrammtyp = eDiagrammTyp.Area
          End Select
       End If
       _App.Optionen.ChartSettings.LegendenText(nSerie) = "Phänogramm (n = " & WorkedItems & ")"

@@ -1,4 +1,4 @@
-Imports NORNERIO.Standard
+﻿Imports NORNERIO.Standard
 Imports NORNERIO.Standard.Controls
 Imports NORNERIO.Standard.Components
 Imports NORNERIO.Standard.Components.Forms
@@ -65,7 +65,7 @@ Partial Public Class ctlAnalysis
 
     ' An empty GUID list is only accepted in query mode, where the whole table is evaluated in the
     ' branch further down.
-    If _GUIDs.Count = 0 And Not _DataSourceMode = clsEnums.eDataSourceMode.Query Then
+    If _GUIDs.Count = 0 And Not _DataSourceMode = clsEnums.eDataSourceMode.DataBase Then
       SetError("Es sind keine Daten für die Auswertung vorhanden.")
       Return False
     Else
@@ -332,7 +332,7 @@ Partial Public Class ctlAnalysis
     Dim intDS As Integer = 0
     Dim tmpSerie As Chart.ChartSeries
 
-    If _GUIDs.Count = 0 And Not _DataSourceMode = clsEnums.eDataSourceMode.Query Then
+    If _GUIDs.Count = 0 And Not _DataSourceMode = clsEnums.eDataSourceMode.DataBase Then
       SetError("Es sind keine Daten für die Auswertung vorhanden.")
       Return False
     Else

@@ -1,4 +1,4 @@
-Imports NORNERIO.MultiBaseCS.BaseClasses
+﻿Imports NORNERIO.MultiBaseCS.BaseClasses
 Imports NORNERIO.MultiBaseCS.Interfaces
 Imports NORNERIO.Standard
 Imports NORNERIO.Standard.BaseClasses.Enums
@@ -73,7 +73,7 @@ Partial Public Class ctlAnalysis
         Me.GridGroupingControl.ColumnCaptions = CType(resources.GetObject("GridGroupingControl.ColumnCaptions"), System.Collections.Generic.Dictionary(Of String, String))
         Me.GridGroupingControl.ColumnMinWidth = 80
         Me.GridGroupingControl.ExcludeColumns = CType(resources.GetObject("GridGroupingControl.ExcludeColumns"), System.Collections.Generic.List(Of String))
-        Me.GridGroupingControl.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.Normal
+        Me.GridGroupingControl.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.Simple
         Me.GridGroupingControl.InternContextmenuOnHeaders_Enabled = False
         Me.GridGroupingControl.InternContextmenuOnHeaders_ShowColumnSchema = False
         Me.GridGroupingControl.InternContextmenuOnHeaders_ShowColumnSelector = False
@@ -93,8 +93,8 @@ Partial Public Class ctlAnalysis
         Me.GridGroupingControl.IsUseGridLines = False
         Me.GridGroupingControl.IsUseInternColumnRemove = False
         Me.GridGroupingControl.IsUseInternColumnSelection = False
-        Me.GridGroupingControl.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.Standard
-        Me.GridGroupingControl.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.Standard
+        Me.GridGroupingControl.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.[Default]
+        Me.GridGroupingControl.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.[Default]
         Me.GridGroupingControl.Location = New System.Drawing.Point(33, 3)
         Me.GridGroupingControl.MaxRowsFilterBar = 50000
         Me.GridGroupingControl.MultiSelect = True
@@ -102,7 +102,7 @@ Partial Public Class ctlAnalysis
         Me.GridGroupingControl.RegistryName = ""
         Me.GridGroupingControl.RegistryType = ""
         Me.GridGroupingControl.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(221, Byte), Integer), CType(CType(252, Byte), Integer))
-        Me.GridGroupingControl.ShowCurrentCellBorderBehavior = Syncfusion.Windows.Forms.Grid.GridShowCurrentCellBorder.VisibleAlways
+        Me.GridGroupingControl.ShowCurrentCellBorderBehavior = Syncfusion.Windows.Forms.Grid.GridShowCurrentCellBorder.AlwaysVisible
         Me.GridGroupingControl.Size = New System.Drawing.Size(302, 242)
         Me.GridGroupingControl.StandardColumns = CType(resources.GetObject("GridGroupingControl.StandardColumns"), System.Collections.Generic.List(Of String))
         Me.GridGroupingControl.TabIndex = 0
@@ -160,7 +160,7 @@ Partial Public Class ctlAnalysis
         Me.SimpleFilterBar.AutoStartSearch = True
         Me.SimpleFilterBar.BackColor = System.Drawing.SystemColors.Control
         Me.SimpleFilterBar.BackgroundColor = System.Drawing.SystemColors.Control
-        Me.SimpleFilterBar.DBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.Unknown
+        Me.SimpleFilterBar.DBMS = NORNERIO.Standard.BaseClasses.Enums.eDBMS.eUnbekannt
         Me.SimpleFilterBar.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.SimpleFilterBar.ExcludeColumns = CType(resources.GetObject("SimpleFilterBar.ExcludeColumns"), System.Collections.Generic.List(Of String))
         Me.SimpleFilterBar.FieldCaptions = CType(resources.GetObject("SimpleFilterBar.FieldCaptions"), System.Collections.Generic.Dictionary(Of String, String))
@@ -181,7 +181,7 @@ Partial Public Class ctlAnalysis
         Me.SimpleFilterBar.ShowFieldSelector = True
         Me.SimpleFilterBar.Size = New System.Drawing.Size(755, 95)
         Me.SimpleFilterBar.TabIndex = 3
-        Me.SimpleFilterBar.WildCardModus = NORNERIO.Standard.Controls.SimpleFilterBar.eWildCardModus.Contains
+        Me.SimpleFilterBar.WildCardModus = NORNERIO.Standard.Controls.SimpleFilterBar.eWildCardModus.VornUndHinten
         '
         'panMain
         '
@@ -212,11 +212,11 @@ Partial Public Class ctlAnalysis
         Me.txtFilterHeader.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtFilterHeader.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtFilterHeader.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtFilterHeader.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.txtFilterHeader.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtFilterHeader.ButtonTabStop = False
         Me.txtFilterHeader.ButtonToolTip = ""
         Me.txtFilterHeader.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtFilterHeader.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.simple
+        Me.txtFilterHeader.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtFilterHeader.ContextMenuInt = Nothing
         Me.txtFilterHeader.DisplayMember = ""
         Me.txtFilterHeader.DisplayText = ""
@@ -256,7 +256,7 @@ Partial Public Class ctlAnalysis
         Me.txtFilterHeader.TextBackColor = System.Drawing.SystemColors.ControlLightLight
         Me.txtFilterHeader.TextColor = System.Drawing.Color.Black
         Me.txtFilterHeader.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtFilterHeader.Type = NORNERIO.Standard.Controls.Eingabe.eType.combobox
+        Me.txtFilterHeader.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDown
         Me.txtFilterHeader.Value = ""
         Me.txtFilterHeader.ValueMember = ""
         '
@@ -314,7 +314,7 @@ Partial Public Class ctlAnalysis
 
     Private _Biber_ShapeFile As Shapefile
 
-    Private _GroupListFields As clsGroupList.udtGroupListFields
+    ' set aside: clsGroupList (002 clsGroupList.vb) is not in the build: Private _GroupListFields As clsGroupList.udtGroupListFields
     ''' <summary>
     ''' The wolf date bounds are nullable too and need the same Nothing check.
     ''' </summary>

@@ -70,7 +70,7 @@ Partial Class ctlGruppe
         ClsApplication1.ErrorDebugInfo = ""
         ClsApplication1.ErrorLine = 0
         ClsApplication1.ErrorNumber = 0
-        ClsApplication1.IsConnectedToInternet = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eInternetConnectState.IsConnected
+        ClsApplication1.IsConnectedToInternet = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eInternetConnectState.Connected
         ClsApplication1.Messages_HasShown = CType(resources.GetObject("ClsApplication1.Messages_HasShown"), System.Collections.Generic.List(Of Integer))
         Me.Gruppenbeobachtung.Application = ClsApplication1
         Me.Gruppenbeobachtung.Cursor = System.Windows.Forms.Cursors.Default

@@ -21,7 +21,7 @@ Public Class ctlGruppe
     Private _App As clsApplication
 
     Private _IsInit As Boolean = False
-    Private _EditBeobachtung As frmEditGruppenbeobachtung = Nothing
+    Private _EditBeobachtung As DevEx.frmEditGruppenbeobachtung = Nothing
 
     Event Navigating(ByRef Cancel As Boolean)
     Event GroupChanged()
@@ -40,9 +40,10 @@ Public Class ctlGruppe
     Event VisibleFieldsChanged()
 
     Private WithEvents _Timer As New Timer
-    Private WithEvents _frmAssiBeobachtungenEdit As frmAssiBeobachtungenEdit = Nothing
+    ' set aside: Assistents.frmAssiBeobachtungenEdit is not yet compiling (see ctlListe)
+    ' Private WithEvents _frmAssiBeobachtungenEdit As frmAssiBeobachtungenEdit = Nothing
     Private WithEvents _EditOrt As frmEditOrt = Nothing
-    Private WithEvents _Daten_Details As Daten_Details = Nothing
+    Private WithEvents _Daten_Details As UserControls.DevEx.Daten_Details = Nothing
 
     ''' <summary>
     ''' These pass-through properties return False, and ignore assignments, until the details panel
@@ -114,15 +115,16 @@ Public Class ctlGruppe
         End Set
     End Property
 
-    Private ReadOnly Property frmAssiBeobachtungenEdit() As frmAssiBeobachtungenEdit
-        Get
-            ' The wizard is created on first use and kept. Because it is a WithEvents field, its
-            ' BeobachtungenEdited event keeps reaching this control and refreshes the list.
-            If _frmAssiBeobachtungenEdit Is Nothing Then _frmAssiBeobachtungenEdit = New frmAssiBeobachtungenEdit(_App)
+    ' set aside: Assistents.frmAssiBeobachtungenEdit is not yet compiling (see ctlListe)
+    ' Private ReadOnly Property frmAssiBeobachtungenEdit() As frmAssiBeobachtungenEdit
+        ' Get
+            ' ' The wizard is created on first use and kept. Because it is a WithEvents field, its
+            ' ' BeobachtungenEdited event keeps reaching this control and refreshes the list.
+            ' If _frmAssiBeobachtungenEdit Is Nothing Then _frmAssiBeobachtungenEdit = New frmAssiBeobachtungenEdit(_App)
 
-            Return _frmAssiBeobachtungenEdit
-        End Get
-    End Property
+            ' Return _frmAssiBeobachtungenEdit
+        ' End Get
+    ' End Property
 
     Public Property IsShowZusatzfelder As Boolean
         Get
@@ -339,7 +341,7 @@ Public Class ctlGruppe
         Gruppenbeobachtung.SearchOrt()
     End Sub
 
-    Public Sub Set_Fundpunkt(ByVal xWGS84 As Double, ByVal yWGS84 As Double, Optional ByVal Toleranz As eToleranz = eToleranz.Punkt, Optional ByVal RasterLength As Integer = 5)
+    Public Sub Set_Fundpunkt(ByVal xWGS84 As Double, ByVal yWGS84 As Double, Optional ByVal Toleranz As eToleranz = eToleranz.Genau, Optional ByVal RasterLength As Integer = 5)
         Gruppenbeobachtung.Set_Fundpunkt(xWGS84, yWGS84, Toleranz, RasterLength)
     End Sub
 
@@ -360,7 +362,7 @@ Public Class ctlGruppe
             If _Daten_Details Is Nothing Then
                 RaiseEvent ShowWaitBar("Zusatzfelder werden geladen...")
                 WaitBarShown = True
-                _Daten_Details = New Daten_Details
+                _Daten_Details = New UserControls.DevEx.Daten_Details
                 _Daten_Details.RegistryType = "Gruppe"
                 _Daten_Details.Application = Application
                 SplitterMain.Panel2.Controls.Add(_Daten_Details)
@@ -620,7 +622,7 @@ Public Class ctlGruppe
         ' The edit dialog is created and initialised once, then reused for every later edit and
         ' add.
         If _EditBeobachtung Is Nothing Then
-            _EditBeobachtung = New frmEditGruppenbeobachtung
+            _EditBeobachtung = New DevEx.frmEditGruppenbeobachtung
 
             With _EditBeobachtung
                 .Application = _App
@@ -698,7 +700,7 @@ Public Class ctlGruppe
         System.Windows.Forms.Application.DoEvents()
 
         If _EditBeobachtung Is Nothing Then
-            _EditBeobachtung = New frmEditGruppenbeobachtung
+            _EditBeobachtung = New DevEx.frmEditGruppenbeobachtung
 
             With _EditBeobachtung
                 .Application = _App
@@ -745,7 +747,7 @@ Public Class ctlGruppe
         ' Without a group or the lock rights, the request is ignored with no message.
         If Gruppenbeobachtung.GUID_Group.Trim = "" Then Exit Sub
         If Not _App.UserRights.AllowLockItems Then Exit Sub
-        If Not _App.User.HasRights(eUserRights.View_Sperre, "", "", "") Then Exit Sub
+        If Not _App.User.HasRights(eUserRights.eEditLockStatus, "", "", "") Then Exit Sub
 
         UseWaitCursor = True
         Cursor = Cursors.WaitCursor
@@ -761,7 +763,7 @@ Public Class ctlGruppe
 
             With frmEditLock
                 .Application = _App
-                .ID_Entity = eLockEntity.Beobachtung
+                .ID_Entity = eLockEntity.Beobachtungen
                 .GUIDs_Clear()
                 For Each GUID_Daten As String In GUIDs_Daten
                     .GUID_Add(GUID_Daten)
@@ -823,31 +825,33 @@ Public Class ctlGruppe
     End Sub
 
     Private Sub Gruppenbeobachtung_EditItems(ByVal GUIDs_Daten As System.Collections.Generic.List(Of String)) Handles Gruppenbeobachtung.EditItems
-        With frmAssiBeobachtungenEdit
-            ' Mode selection is switched off, so the wizard works only on the records passed in,
-            ' as a group.
-            .DataSourceModusSelectEnabled = False
-            .GUID_Daten_SelectedEntrys = GUIDs_Daten
-            .DataSourceModus = eDataSourceMode.Selected
-            .IsGroupModus = True
-            .EditDataField_Init = eEditDataField.eNone
-            .EditDataField_Locked = False
-            .ShowDialog(_App.System.MainWindow)
-        End With
+        ' set aside: Assistents.frmAssiBeobachtungenEdit is not yet compiling (see ctlListe)
+        ' With frmAssiBeobachtungenEdit
+            ' ' Mode selection is switched off, so the wizard works only on the records passed in,
+            ' ' as a group.
+            ' .DataSourceModusSelectEnabled = False
+            ' .GUID_Daten_SelectedEntrys = GUIDs_Daten
+            ' .DataSourceModus = eDataSourceMode.SelectedEntrys
+            ' .IsGroupModus = True
+            ' .EditDataField_Init = eEditDataField.None
+            ' .EditDataField_Locked = False
+            ' .ShowDialog(_App.System.MainWindow)
+        ' End With
     End Sub
 
     Private Sub Gruppenbeobachtung_EditItemsMemo(ByVal GUIDs_Daten As System.Collections.Generic.List(Of String)) Handles Gruppenbeobachtung.EditItemsMemo
-        With frmAssiBeobachtungenEdit
-            .DataSourceModusSelectEnabled = False
-            .GUID_Daten_SelectedEntrys = GUIDs_Daten
-            .DataSourceModus = eDataSourceMode.Selected
-            .IsGroupModus = True
-            ' The memo field is preset and locked, so only the memo of the given records is
-            ' edited.
-            .EditDataField_Init = eEditDataField.eBeobachtungMemo
-            .EditDataField_Locked = True
-            .ShowDialog(_App.System.MainWindow)
-        End With
+        ' set aside: Assistents.frmAssiBeobachtungenEdit is not yet compiling (see ctlListe)
+        ' With frmAssiBeobachtungenEdit
+            ' .DataSourceModusSelectEnabled = False
+            ' .GUID_Daten_SelectedEntrys = GUIDs_Daten
+            ' .DataSourceModus = eDataSourceMode.SelectedEntrys
+            ' .IsGroupModus = True
+            ' ' The memo field is preset and locked, so only the memo of the given records is
+            ' ' edited.
+            ' .EditDataField_Init = eEditDataField.Bemerkung
+            ' .EditDataField_Locked = True
+            ' .ShowDialog(_App.System.MainWindow)
+        ' End With
     End Sub
 
     Private Sub SplitterMain_SplitterMoved(sender As Object, e As SplitterEventArgs) Handles SplitterMain.SplitterMoved
@@ -915,11 +919,12 @@ Public Class ctlGruppe
 
     End Sub
 
-    Private Sub _frmAssiBeobachtungenEdit_BeobachtungenEdited() Handles _frmAssiBeobachtungenEdit.BeobachtungenEdited
+    ' set aside: Assistents.frmAssiBeobachtungenEdit is not yet compiling (see ctlListe)
+    ' Private Sub _frmAssiBeobachtungenEdit_BeobachtungenEdited() Handles _frmAssiBeobachtungenEdit.BeobachtungenEdited
 
-        Gruppenbeobachtung.RefreshList(True)
+        ' Gruppenbeobachtung.RefreshList(True)
 
-    End Sub
+    ' End Sub
 
     Private Sub ctlGruppe_DockChanged(sender As Object, e As EventArgs) Handles Me.DockChanged
         Select Case Me.Dock

@@ -36,11 +36,11 @@ Partial Class ctlZusatzmodule
         '
         'Zusatzmodule
         '
-        Me.Zusatzmodule.AddInType = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eAddInType.Undefiniert
+        Me.Zusatzmodule.AddInType = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eAddInType.Unbekannt
         Me.Zusatzmodule.Application = Nothing
         Me.Zusatzmodule.Aufnahme = Nothing
         Me.Zusatzmodule.Cursor = System.Windows.Forms.Cursors.Default
-        Me.Zusatzmodule.DetailModus = CType((NORNERIO.MultiBaseCS.UserControls.Zusatzmodule.eDetailModus.SHOW_DETAILKARTE Or NORNERIO.MultiBaseCS.UserControls.Zusatzmodule.eDetailModus.SHOW_PROPERTIES), NORNERIO.MultiBaseCS.UserControls.Zusatzmodule.eDetailModus)
+        Me.Zusatzmodule.DetailModus = NORNERIO.MultiBaseCS.UserControls.Zusatzmodule.eDetailModus.GMapViewer
         Me.Zusatzmodule.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Zusatzmodule.GUID_Aufnahme = ""
         Me.Zusatzmodule.GUID_Ort = ""

@@ -155,7 +155,7 @@ Public Class ctlZusatzmodule
         Get
             ' The map is one object shared through Application.Objects. It is created here only if
             ' no other part created it first.
-            If Application.Objects.Exists(clsApplication_Objects.eObjects.oS34uKarte) = False Then
+            If Application.Objects.Exists(clsApplication_Objects.eObjects.Map) = False Then
                 Dim MapObject As New UserControls.clsMap
                 With MapObject
                     .Application = Application
@@ -163,9 +163,9 @@ Public Class ctlZusatzmodule
                     ' its existing settings stay.
                     .Result_RasterValueLength = 5
                 End With
-                Application.Objects.AddObject(clsApplication_Objects.eObjects.oS34uKarte, CType(MapObject, Object))
+                Application.Objects.AddObject(clsApplication_Objects.eObjects.Map, CType(MapObject, Object))
             End If
-            Return Application.Objects.GetObject(clsApplication_Objects.eObjects.oS34uKarte)
+            Return Application.Objects.GetObject(clsApplication_Objects.eObjects.Map)
         End Get
     End Property
 
@@ -175,11 +175,11 @@ Public Class ctlZusatzmodule
             ' The search form is also shared through Application.Objects, and only the reference
             ' is cached here.
             If _frmSearchOrte Is Nothing Then
-                If Application.Objects.Exists(clsApplication_Objects.eObjects.oSearchOrte) = False Then
+                If Application.Objects.Exists(clsApplication_Objects.eObjects.SearchOrt) = False Then
                     Dim frmOrte As New UserControls.frmSearchOrte(Me.Application, "", "")
-                    Application.Objects.AddObject(clsApplication_Objects.eObjects.oSearchOrte, CType(frmOrte, Object))
+                    Application.Objects.AddObject(clsApplication_Objects.eObjects.SearchOrt, CType(frmOrte, Object))
                 End If
-                _frmSearchOrte = Application.Objects.GetObject(clsApplication_Objects.eObjects.oSearchOrte)
+                _frmSearchOrte = Application.Objects.GetObject(clsApplication_Objects.eObjects.SearchOrt)
             End If
             ' The filters are reapplied on every access because the shared form may have been
             ' configured by another caller.
@@ -192,16 +192,16 @@ Public Class ctlZusatzmodule
                 .ParentRegistryName = cRegistryName
                 ' The place-type filter depends on the current add-in type.
                 Select Case Me.Zusatzmodule.AddInType
-                    Case clsEnums.eAddInType.MatrixFrequenz
-                        .Include_ID_Ortstypen_Set(0)
-                        .Filter_ID_Ortstypen_Set(3)
-                        .Filter_Ortstyp_Enabled = True
-                        .Filter_ID_Ortstyp = 3
-                    Case clsEnums.eAddInType.Mauserasterkartierung
-                        .Include_ID_Ortstypen_Set(0)
-                        .Filter_ID_Ortstypen_Set(8)
-                        .Filter_Ortstyp_Enabled = True
-                        .Filter_ID_Ortstyp = 8
+                    ' set aside: eAddInType has no MatrixFrequenz (the branch below with it): Case clsEnums.eAddInType.MatrixFrequenz
+                        ' .Include_ID_Ortstypen_Set(0)
+                        ' .Filter_ID_Ortstypen_Set(3)
+                        ' .Filter_Ortstyp_Enabled = True
+                        ' .Filter_ID_Ortstyp = 3
+                    ' set aside: eAddInType has no Mauserasterkartierung (the branch below with it): Case clsEnums.eAddInType.Mauserasterkartierung
+                        ' .Include_ID_Ortstypen_Set(0)
+                        ' .Filter_ID_Ortstypen_Set(8)
+                        ' .Filter_Ortstyp_Enabled = True
+                        ' .Filter_ID_Ortstyp = 8
                     Case Else
                         .Include_ID_Ortstypen_Set(0)
                         .Filter_ID_Ortstypen_Set(0)
@@ -492,10 +492,10 @@ Public Class ctlZusatzmodule
     Private Sub Zusatzmodule_SearchAufnahme() Handles Zusatzmodule.SearchAufnahme
         Dim sSQL = New StringBuilder
         Dim con As String = "", conclose As String = ""
-        Dim frmSearch As NORNERIO.Standard.Components.Forms.frmListSearch
+        Dim frmSearch As NORNERIO.Standard.Components.Forms.DevEx.frmListSearch
 
         Select Case Application.Database.DBMS
-            Case Standard.BaseClasses.Enums.eDBMS.MSAccess03
+            Case Standard.BaseClasses.Enums.eDBMS.eAccess
                 ' Access needs nested parentheses when joins are chained. "(((" opens three levels
                 ' and each of the last three joins closes one: FROM (((A JOIN B) JOIN C) JOIN D)
                 ' JOIN E. For other DBMS both strings stay empty.
@@ -527,7 +527,7 @@ Public Class ctlZusatzmodule
             ' This check uses the DBMS of the actual connection and rewrites the joins into the
             ' LEFT JOIN form Access expects.
             Select Case Application.NetObjects.Access.DBMS(Application.Database.OLEDBConnection)
-                Case Standard.BaseClasses.Enums.eDBMS.MSAccess03
+                Case Standard.BaseClasses.Enums.eDBMS.eAccess
                     sSQL = sSQL.Replace("LEFT OUTER JOIN", "LEFT JOIN")
             End Select
         End If
@@ -548,7 +548,7 @@ Public Class ctlZusatzmodule
             End If
         Next
 
-        frmSearch = New NORNERIO.Standard.Components.Forms.frmListSearch("", "")
+        frmSearch = New NORNERIO.Standard.Components.Forms.DevEx.frmListSearch("", "")
         Application.NetObjects.Functions.SetStyle_ListSearch(frmSearch, Application)
         With frmSearch
             .ExcludeSearchColumns.Clear()
@@ -623,7 +623,7 @@ Public Class ctlZusatzmodule
                 ' and the same flag closes it at the end.
                 RaiseEvent ShowWaitBar("Zusatzfelder werden geladen...")
                 IsAdditionalFieldRefreshed = True
-                _Daten_Details = New UserControls.Daten_Details
+                _Daten_Details = New UserControls.DevEx.Daten_Details
                 _Daten_Details.RegistryType = "Erweiterungen"
                 _Daten_Details.Application = Application
                 ' Added to Panel2 before docking so it fills the right panel.
@@ -657,13 +657,13 @@ Public Class ctlZusatzmodule
 
         With Map
             .AllowEdit = False
-            .MapControlModus = UserControls.clsMap.eMapControlModus.Anzeige_Ort
+            .MapControlModus = UserControls.clsMap.eMapControlModus.Fundpunktanzeige
             ' The map is shared, so the geometries from any earlier display are removed before
             ' this place is drawn.
-            .ClearGeometries(UserControls.clsMap.eGeometrieTypes.Bestand)
-            .ClearGeometries(UserControls.clsMap.eGeometrieTypes.Einheit)
-            .ClearGeometries(UserControls.clsMap.eGeometrieTypes.Gitterzelle)
-            .ClearGeometries(UserControls.clsMap.eGeometrieTypes.Ort)
+            .ClearGeometries(UserControls.clsMap.eGeometrieTypes.Points)
+            .ClearGeometries(UserControls.clsMap.eGeometrieTypes.Lines)
+            .ClearGeometries(UserControls.clsMap.eGeometrieTypes.Polygons)
+            .ClearGeometries(UserControls.clsMap.eGeometrieTypes.UserGeometries)
 
             If clsGlobalFunctions.GUID_Empty(GUID_Ort) Then
                 ' A coordinate pair of 0/0 counts as no find point. A non-zero value on either
@@ -720,7 +720,7 @@ Public Class ctlZusatzmodule
 #Region "Eigenschaften"
     Private WithEvents _EditOrt As frmEditOrt = Nothing
     Private WithEvents _Timer As New System.Windows.Forms.Timer
-    Private WithEvents _Daten_Details As UserControls.Daten_Details = Nothing
+    Private WithEvents _Daten_Details As UserControls.DevEx.Daten_Details = Nothing
 #End Region
 
 #Region "Ereignisse"

@@ -407,7 +407,7 @@ Partial Public Class frmEditZusatzBeobachtung
 
         ' Both rights checks repeat here so the method refuses on its own, whoever calls it.
         If Not Me._App.UserRights.AllowLockItems Then Exit Sub
-        If Not Me._App.User.HasRights(clsEnums.eUserRights.Praktikant, "", "", "") Then Exit Sub
+        If Not Me._App.User.HasRights(clsEnums.eUserRights.eEditLockStatus, "", "", "") Then Exit Sub
 
 
         If NewStatus Then
@@ -416,7 +416,7 @@ Partial Public Class frmEditZusatzBeobachtung
 
             With newForm
                 .Application = Me._App
-                .ID_Entity = clsEnums.eLockEntity.Beobachtung
+                .ID_Entity = clsEnums.eLockEntity.Beobachtungen
                 .GUIDs_Clear()
                 .GUID_Add(Me.Beobachtung.GUID_Daten)
                 ' Cancelling the dialog leaves the lock status and the form unchanged.
@@ -517,27 +517,27 @@ Partial Public Class frmEditZusatzBeobachtung
 
         End If
 
-        ' Values from eParameter and eMenu_Global share this one Select, so they must not overlap;
+        ' The date and lock menu codes share this one Select, so they must not overlap;
         ' on a clash the earlier Case wins.
         Select Case CInt(tag)
 
-            Case clsEnums.eParameter.SetDateToToday
+            Case cMenu_Datum_Heute
                 ' Date changes are refused when the record cannot be edited.
                 If Not Me.CanEditBeobachtung Then Exit Sub
                 Me.SetFieldValue(eFields.Jahr, Now.Month & "/" & Now.Year)
                 Me.SetFieldValue(eFields.Datum, Now.Date.ToString("dd.MM.yyyy"))
 
-            Case clsEnums.eParameter.SetDateByPopUp
+            Case cMenu_Datum_Calender
                 If Not Me.CanEditBeobachtung Then Exit Sub
                 Me.ShowDatePicker()
 
-            Case clsEnums.eParameter.DeleteDate
+            Case cMenu_Datum_Delete
                 Me.SetFieldValue(eFields.Datum, "")
 
                 'Kontextmenü-Punkte zum Schützen eines Eintrags
-            Case clsEnums.eMenu_Global.LockItem_Remove
+            Case cMenu_Allgemein_Lock_Disable
                 ' And evaluates both rights checks even when the first is False.
-                If Me._App.UserRights.AllowLockItems And Me._App.User.HasRights(clsEnums.eUserRights.Praktikant, "", "", "") Then
+                If Me._App.UserRights.AllowLockItems And Me._App.User.HasRights(clsEnums.eUserRights.eEditLockStatus, "", "", "") Then
                     ' Pending edits are saved first, so they are not lost when the record is
                     ' refreshed after the lock change.
                     Me.StoreData()
@@ -545,8 +545,8 @@ Partial Public Class frmEditZusatzBeobachtung
                     Me.RefreshEnabled()
                 End If
 
-            Case clsEnums.eMenu_Global.LockItem_Set
-                If Me._App.UserRights.AllowLockItems And Me._App.User.HasRights(clsEnums.eUserRights.Praktikant, "", "", "") Then
+            Case cMenu_Allgemein_Lock_Enable
+                If Me._App.UserRights.AllowLockItems And Me._App.User.HasRights(clsEnums.eUserRights.eEditLockStatus, "", "", "") Then
                     Me.StoreData()
                     Me.SetNewLockStatus(True)
                     Me.RefreshEnabled()

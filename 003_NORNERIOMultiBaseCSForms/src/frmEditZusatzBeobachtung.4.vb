@@ -55,9 +55,9 @@ Partial Public Class frmEditZusatzBeobachtung
                 With _App.NetObjects.ComboBoxDatasets
                     ' Adding only when the value is absent keeps a repeated call from creating
                     ' duplicate entries.
-                    If .ContainsValue(CB.DataTable, clsComboBoxDatasets.eComboDatasetTyp.AnzahlGenauigkeit, sValue) Then
+                    If .ContainsValue(CB.DataTable, clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitAnzahl, sValue) Then
                     Else
-                        .AddValue(CB.DataTable, clsComboBoxDatasets.eComboDatasetTyp.AnzahlGenauigkeit, sValue)
+                        .AddValue(CB.DataTable, clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitAnzahl, sValue)
                     End If
                 End With
                 ' Refresh runs after the value may have been added and before Value is assigned,
@@ -101,26 +101,26 @@ Partial Public Class frmEditZusatzBeobachtung
                 ' The person table is built only when there is none or the shared dataset changed
                 ' since the Ticks stored on the control. Otherwise the existing table is kept and
                 ' only ClearValues runs on it.
-                If CB.DataTable Is Nothing OrElse _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.Person, CB.Ticks) Then
+                If CB.DataTable Is Nothing OrElse _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.Beobachter, CB.Ticks) Then
                     sL.Clear()
-                    sL.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Person))
+                    sL.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter))
                     With CB
-                        .Type = FilterTextBox.eType.Classic
+                        .Type = FilterTextBox.eType.DropDown
                         .OwnerForm = Me.ParentForm
                         ' sL names only the display column of the person dataset.
-                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Person, True), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Person), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Person), sL)
+                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Beobachter, True), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter), sL)
                         .IsShowAllIfOnlyOneLeft = True
                     End With
                 Else
                     With _App.NetObjects.ComboBoxDatasets
-                        .ClearValues(CB.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Person)
+                        .ClearValues(CB.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beobachter)
 
                     End With
                 End If
                 With _App.NetObjects.ComboBoxDatasets
-                    If .ContainsValue(CB.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Person, sValue) Then
+                    If .ContainsValue(CB.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beobachter, sValue) Then
                     Else
-                        .AddValue(CB.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Person, sValue)
+                        .AddValue(CB.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beobachter, sValue)
                     End If
                 End With
                 With CB
@@ -130,7 +130,7 @@ Partial Public Class frmEditZusatzBeobachtung
                     .Value = sValue
                     ' Recording the dataset's current Ticks lets the next call skip rebuilding
                     ' until the dataset changes again.
-                    .Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(clsComboBoxDatasets.eComboDatasetTyp.Person)
+                    .Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(clsComboBoxDatasets.eComboDatasetTyp.Beobachter)
                 End With
                 Return True
 
@@ -171,9 +171,9 @@ Partial Public Class frmEditZusatzBeobachtung
                         sValue = "0"
                 End Select
                 With CB
-                    If _App.NetObjects.ComboBoxDatasets.ContainsValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.JaNeinUnsicher, sValue) Then
+                    If _App.NetObjects.ComboBoxDatasets.ContainsValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.JaNein, sValue) Then
                     Else
-                        _App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.JaNeinUnsicher, sValue)
+                        _App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.JaNein, sValue)
                     End If
                     .Refresh()
                     .Value = sValue
@@ -192,9 +192,9 @@ Partial Public Class frmEditZusatzBeobachtung
                         sValue = "0"
                 End Select
                 With CB
-                    If _App.NetObjects.ComboBoxDatasets.ContainsValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.JaNeinUnsicher, sValue) Then
+                    If _App.NetObjects.ComboBoxDatasets.ContainsValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.JaNein, sValue) Then
                     Else
-                        _App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.JaNeinUnsicher, sValue)
+                        _App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.JaNein, sValue)
                     End If
                     .Refresh()
                     .Value = sValue
@@ -234,9 +234,9 @@ Partial Public Class frmEditZusatzBeobachtung
                 CB = CType(c, FilterTextBox)
                 If sValue.Trim = "" Then sValue = "0"
                 With CB
-                    If _App.NetObjects.ComboBoxDatasets.ContainsValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Nachweisart, sValue) Then
+                    If _App.NetObjects.ComboBoxDatasets.ContainsValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Nachweistyp, sValue) Then
                     Else
-                        _App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Nachweisart, sValue)
+                        _App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Nachweistyp, sValue)
                     End If
                     .Refresh()
                     .Value = sValue
@@ -248,9 +248,9 @@ Partial Public Class frmEditZusatzBeobachtung
                 CB = CType(c, FilterTextBox)
                 If sValue.Trim = "" Then sValue = "0"
                 With CB
-                    If _App.NetObjects.ComboBoxDatasets.ContainsValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Verhaltensweise, sValue) Then
+                    If _App.NetObjects.ComboBoxDatasets.ContainsValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Verhalten, sValue) Then
                     Else
-                        _App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Verhaltensweise, sValue)
+                        _App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Verhalten, sValue)
                     End If
                     .Refresh()
                     .Value = sValue
@@ -263,9 +263,9 @@ Partial Public Class frmEditZusatzBeobachtung
                 ' No blank default is applied here, so an empty value is checked and added to the
                 ' list as it is.
                 With CB
-                    If _App.NetObjects.ComboBoxDatasets.ContainsValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.ZusatzInfo, sValue) Then
+                    If _App.NetObjects.ComboBoxDatasets.ContainsValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Quelle, sValue) Then
                     Else
-                        _App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.ZusatzInfo, sValue)
+                        _App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Quelle, sValue)
                     End If
                     .Refresh()
                     .Value = sValue
@@ -284,14 +284,14 @@ Partial Public Class frmEditZusatzBeobachtung
                 ' it applies whenever the user has origin items. Any other mode leaves it empty,
                 ' so the list is unfiltered.
                 Select Case _App.User.Herkunft_Mode
-                    Case clsEnums.eModeHerkunft.Normal
+                    Case clsEnums.eModeHerkunft.ReduceRights
                         If Not Beobachtung_IsNew Then
                             If Not GUID_Equal(_Beobachtung.GUID_User, _App.User.GUID_User) Then
                                 HerkuntGUID_Filter = _App.User.Herkunft_GUID_Herkunft_ComboxDataset_Filter
                             End If
                         End If
 
-                    Case clsEnums.eModeHerkunft.MultiCheckingCall
+                    Case clsEnums.eModeHerkunft.ExpandRights
                         If _App.User.Herkunft_HasItems Then
                             HerkuntGUID_Filter = _App.User.Herkunft_GUID_Herkunft_ComboxDataset_Filter
                         End If
@@ -306,31 +306,31 @@ Partial Public Class frmEditZusatzBeobachtung
                 If sValue.Trim = "" Then sValue = FormatGUID_Std(Guid.Empty.ToString)
                 ' Unlike the person branch, Or evaluates both sides, so IsUpdated is called even
                 ' when there is no table yet.
-                If CB.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.Datensatzherkunft, CB.Ticks) Then
+                If CB.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.Datenbankherkunft, CB.Ticks) Then
                     sL.Clear()
-                    sL.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Datensatzherkunft))
+                    sL.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Datenbankherkunft))
                     With CB
-                        .Type = FilterTextBox.eType.Classic
+                        .Type = FilterTextBox.eType.DropDown
                         .OwnerForm = Me.ParentForm
-                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Datensatzherkunft, True, 0, clsEnums.eAddInType.None, HerkuntGUID_Filter, ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Datensatzherkunft), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Datensatzherkunft), sL)
+                        .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Datenbankherkunft, True, 0, clsEnums.eAddInType.Unbekannt, HerkuntGUID_Filter, ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Datenbankherkunft), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Datenbankherkunft), sL)
                         .IsShowAllIfOnlyOneLeft = True
                     End With
                 Else
                     With _App.NetObjects.ComboBoxDatasets
-                        .ClearValues(CB.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Datensatzherkunft)
+                        .ClearValues(CB.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Datenbankherkunft)
 
                     End With
                 End If
                 With _App.NetObjects.ComboBoxDatasets
-                    If .ContainsValue(CB.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Datensatzherkunft, sValue) Then
+                    If .ContainsValue(CB.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Datenbankherkunft, sValue) Then
                     Else
-                        .AddValue(CB.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Datensatzherkunft, sValue)
+                        .AddValue(CB.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Datenbankherkunft, sValue)
                     End If
                 End With
                 With CB
                     If .MustRefresh Then .Refresh()
                     .Value = sValue
-                    .Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(clsComboBoxDatasets.eComboDatasetTyp.Datensatzherkunft)
+                    .Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(clsComboBoxDatasets.eComboDatasetTyp.Datenbankherkunft)
                     ' The filter is stored with the table so the comparison above can detect a
                     ' change on the next call.
                     .TagExt = HerkuntGUID_Filter
@@ -343,9 +343,9 @@ Partial Public Class frmEditZusatzBeobachtung
                 CB = CType(c, FilterTextBox)
                 If sValue.Trim = "" Then sValue = "0"
                 With CB
-                    If _App.NetObjects.ComboBoxDatasets.ContainsValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beobachtungsqualitaet, sValue) Then
+                    If _App.NetObjects.ComboBoxDatasets.ContainsValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Qualitaet, sValue) Then
                     Else
-                        _App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beobachtungsqualitaet, sValue)
+                        _App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Qualitaet, sValue)
                     End If
                     .Refresh()
                     .Value = sValue
@@ -371,9 +371,9 @@ Partial Public Class frmEditZusatzBeobachtung
                 CB = CType(c, FilterTextBox)
                 If sValue.Trim = "" Then sValue = "0"
                 With CB
-                    If _App.NetObjects.ComboBoxDatasets.ContainsValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.ReproduktionsCode, sValue) Then
+                    If _App.NetObjects.ComboBoxDatasets.ContainsValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Reproduktion, sValue) Then
                     Else
-                        _App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.ReproduktionsCode, sValue)
+                        _App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Reproduktion, sValue)
                     End If
                     .Refresh()
                     .Value = sValue
@@ -399,9 +399,9 @@ Partial Public Class frmEditZusatzBeobachtung
                 CB = CType(c, FilterTextBox)
                 ' As with the source field, a blank value is passed through without defaulting.
                 With CB
-                    If _App.NetObjects.ComboBoxDatasets.ContainsValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Anzahl, sValue) Then
+                    If _App.NetObjects.ComboBoxDatasets.ContainsValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.ID_UF_59, sValue) Then
                     Else
-                        _App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Anzahl, sValue)
+                        _App.NetObjects.ComboBoxDatasets.AddValue(.DataTable, clsComboBoxDatasets.eComboDatasetTyp.ID_UF_59, sValue)
                     End If
                     .Refresh()
                     .Value = sValue

@@ -138,12 +138,12 @@ Partial Public Class frmEditZusatzBeobachtung
                 cbx = New FilterTextBox
                 ' Variable instanzieren und Eigenschaften setzen
                 Daten.Clear()
-                Daten.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BaseAnzahlGenauigkeiten))
+                Daten.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitAnzahl))
                 With cbx
-                    .Type = FilterTextBox.eType.Simple
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BaseAnzahlGenauigkeiten, True, 0, _ID_AddIn),
-                                _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BaseAnzahlGenauigkeiten),
-                                _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.BaseAnzahlGenauigkeiten), Daten)
+                    .Type = FilterTextBox.eType.DropDownList
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitAnzahl, True, 0, _ID_AddIn),
+                                _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitAnzahl),
+                                _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitAnzahl), Daten)
                     .IsShowAllIfOnlyOneLeft = True
                     .Height = ComboBoxHeight
                 End With
@@ -152,12 +152,12 @@ Partial Public Class frmEditZusatzBeobachtung
                 cbx = New FilterTextBox
                 ' Variable instanzieren und Eigenschaften setzen
                 Daten.Clear()
-                Daten.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Bewertung_Fundzusammenhang))
+                Daten.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.FundTyp))
                 With cbx
-                    .Type = FilterTextBox.eType.Simple
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Bewertung_Fundzusammenhang, True, 0, _ID_AddIn),
-                                _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Bewertung_Fundzusammenhang),
-                                _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Bewertung_Fundzusammenhang), Daten)
+                    .Type = FilterTextBox.eType.DropDownList
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.FundTyp, True, 0, _ID_AddIn),
+                                _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.FundTyp),
+                                _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.FundTyp), Daten)
                     .IsShowAllIfOnlyOneLeft = True
                     .Height = ComboBoxHeight
                 End With
@@ -166,15 +166,15 @@ Partial Public Class frmEditZusatzBeobachtung
                 cbx = New FilterTextBox
                 ' Variable instanzieren und Eigenschaften setzen
                 Daten.Clear()
-                Daten.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachtungseinheiten))
+                Daten.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Einheit))
                 With cbx
-                    .Type = FilterTextBox.eType.Simple
+                    .Type = FilterTextBox.eType.DropDownList
                     ' The lists that pass ID_Kategorie_ComboBoxen here instead of 0 are Einheit,
                     ' Besatz, Habitat, Material, Nachweistyp, Verhalten, Quartiertyp,
                     ' Reproduktion, Revierstatus and UF_59.
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Beobachtungseinheiten, True, ID_Kategorie_ComboBoxen, _ID_AddIn),
-                                _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachtungseinheiten),
-                                _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachtungseinheiten), Daten)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Einheit, True, ID_Kategorie_ComboBoxen, _ID_AddIn),
+                                _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Einheit),
+                                _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Einheit), Daten)
                     .IsShowAllIfOnlyOneLeft = True
                     .Height = ComboBoxHeight
                 End With
@@ -183,13 +183,13 @@ Partial Public Class frmEditZusatzBeobachtung
                 cbx = New FilterTextBox
                 ' Variable instanzieren und Eigenschaften setzen
                 Daten.Clear()
-                Daten.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachtungsquellen))
+                Daten.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Quelle))
                 With cbx
                     ' Quelle is the only list using SimpleBinary; every other list uses Simple.
-                    .Type = FilterTextBox.eType.SimpleBinary
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Beobachtungsquellen, True, 0, _ID_AddIn),
-                                _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachtungsquellen),
-                                _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachtungsquellen), Daten)
+                    .Type = FilterTextBox.eType.DropDownList
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Quelle, True, 0, _ID_AddIn),
+                                _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Quelle),
+                                _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Quelle), Daten)
                     .IsShowAllIfOnlyOneLeft = True
                     .Height = ComboBoxHeight
                 End With
@@ -200,7 +200,7 @@ Partial Public Class frmEditZusatzBeobachtung
                 Daten.Clear()
                 Daten.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter))
                 With cbx
-                    .Type = FilterTextBox.eType.Simple
+                    .Type = FilterTextBox.eType.DropDownList
                     .IsShowAllIfOnlyOneLeft = True
                     .Height = ComboBoxHeight
                 End With
@@ -213,15 +213,15 @@ Partial Public Class frmEditZusatzBeobachtung
                 cbx = New FilterTextBox
                 ' Variable instanzieren und Eigenschaften setzen
                 With cbx
-                    .Type = FilterTextBox.eType.Simple
+                    .Type = FilterTextBox.eType.DropDownList
                     .IsShowAllIfOnlyOneLeft = True
                     .Height = ComboBoxHeight
                     ' Clearing first means only the two rules below apply. Rows whose
                     ' ID_TaxaStatus equals invalid are drawn struck through, and synonym rows are
                     ' drawn in italic.
                     .ClearStyles()
-                    .AddStyle("ID_TaxaStatus", CInt(eTaxaStatus.invalid), , FontStyle.Strikeout)
-                    .AddStyle("ID_TaxaStatus", CInt(eTaxaStatus.synonym), , FontStyle.Italic)
+                    .AddStyle("ID_TaxaStatus", CInt(clsEnums.eTaxaStatus.TaxaUngueltig), , FontStyle.Strikeout)
+                    .AddStyle("ID_TaxaStatus", CInt(clsEnums.eTaxaStatus.TaxaSynonym), , FontStyle.Italic)
                 End With
                 ' This case makes no AddDataTable call. CheckCombo_Art is handed the new list with
                 ' 0, and it runs only after the styles are in place.
@@ -231,12 +231,12 @@ Partial Public Class frmEditZusatzBeobachtung
                 cbx = New FilterTextBox
                 ' Variable instanzieren und Eigenschaften setzen
                 Daten.Clear()
-                Daten.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beringer))
+                Daten.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Besatz))
                 With cbx
-                    .Type = FilterTextBox.eType.Simple
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Beringer, True, ID_Kategorie_ComboBoxen, _ID_AddIn),
-                                _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beringer),
-                                _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Beringer), Daten)
+                    .Type = FilterTextBox.eType.DropDownList
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Besatz, True, ID_Kategorie_ComboBoxen, _ID_AddIn),
+                                _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Besatz),
+                                _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Besatz), Daten)
                     .IsShowAllIfOnlyOneLeft = True
                     .Height = ComboBoxHeight
                 End With
@@ -246,13 +246,13 @@ Partial Public Class frmEditZusatzBeobachtung
                 cbx = New FilterTextBox
                 ' Variable instanzieren und Eigenschaften setzen
                 Daten.Clear()
-                Daten.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.ZB_BirdCounting_Rasterfeldtyp))
+                Daten.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.JaNein))
                 With cbx
-                    .Type = FilterTextBox.eType.Simple
+                    .Type = FilterTextBox.eType.DropDownList
                     ' This call, and the one for Flag_Aggregiert, passes no _ID_AddIn argument.
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.ZB_BirdCounting_Rasterfeldtyp, True, 0),
-                                _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.ZB_BirdCounting_Rasterfeldtyp),
-                                _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.ZB_BirdCounting_Rasterfeldtyp), Daten)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.JaNein, True, 0),
+                                _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.JaNein),
+                                _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.JaNein), Daten)
                     .IsShowAllIfOnlyOneLeft = True
                     .Height = ComboBoxHeight
                 End With
@@ -261,14 +261,14 @@ Partial Public Class frmEditZusatzBeobachtung
                 cbx = New FilterTextBox
                 ' Variable instanzieren und Eigenschaften setzen
                 Daten.Clear()
-                Daten.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.ZB_BirdCounting_Rasterfeldtyp))
+                Daten.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.JaNein))
                 With cbx
-                    .Type = FilterTextBox.eType.Simple
+                    .Type = FilterTextBox.eType.DropDownList
                     ' Unlike the UF_56 case, which uses the same dataset, this passes False as the
                     ' second argument.
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.ZB_BirdCounting_Rasterfeldtyp, False, 0),
-                                _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.ZB_BirdCounting_Rasterfeldtyp),
-                                _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.ZB_BirdCounting_Rasterfeldtyp), Daten)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.JaNein, False, 0),
+                                _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.JaNein),
+                                _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.JaNein), Daten)
                     .IsShowAllIfOnlyOneLeft = True
                     .Height = ComboBoxHeight
                 End With
@@ -280,7 +280,7 @@ Partial Public Class frmEditZusatzBeobachtung
                 Daten.Clear()
                 Daten.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Habitat))
                 With cbx
-                    .Type = FilterTextBox.eType.Simple
+                    .Type = FilterTextBox.eType.DropDownList
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Habitat, True, ID_Kategorie_ComboBoxen, _ID_AddIn),
                                 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Habitat),
                                 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Habitat), Daten)
@@ -293,12 +293,12 @@ Partial Public Class frmEditZusatzBeobachtung
                 cbx = New FilterTextBox
                 ' Variable instanzieren und Eigenschaften setzen
                 Daten.Clear()
-                Daten.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.KryoMaterial))
+                Daten.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Material))
                 With cbx
-                    .Type = FilterTextBox.eType.Simple
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.KryoMaterial, True, ID_Kategorie_ComboBoxen, _ID_AddIn),
-                                _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.KryoMaterial),
-                                _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.KryoMaterial), Daten)
+                    .Type = FilterTextBox.eType.DropDownList
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Material, True, ID_Kategorie_ComboBoxen, _ID_AddIn),
+                                _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Material),
+                                _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Material), Daten)
                     .IsShowAllIfOnlyOneLeft = True
                     .Height = ComboBoxHeight
                 End With
@@ -310,7 +310,7 @@ Partial Public Class frmEditZusatzBeobachtung
                 Daten.Clear()
                 Daten.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Nachweistyp))
                 With cbx
-                    .Type = FilterTextBox.eType.Simple
+                    .Type = FilterTextBox.eType.DropDownList
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Nachweistyp, True, ID_Kategorie_ComboBoxen, _ID_AddIn),
                                 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Nachweistyp),
                                 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Nachweistyp), Daten)
@@ -325,7 +325,7 @@ Partial Public Class frmEditZusatzBeobachtung
                 Daten.Clear()
                 Daten.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Verhalten))
                 With cbx
-                    .Type = FilterTextBox.eType.Simple
+                    .Type = FilterTextBox.eType.DropDownList
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Verhalten, True, ID_Kategorie_ComboBoxen, _ID_AddIn),
                                 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Verhalten),
                                 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Verhalten), Daten)
@@ -337,9 +337,9 @@ Partial Public Class frmEditZusatzBeobachtung
                 cbx = New FilterTextBox
                 ' Variable instanzieren und Eigenschaften setzen
                 Daten.Clear()
-                Daten.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.EURINGHerkunft))
+                Daten.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Herkunft))
                 With cbx
-                    .Type = FilterTextBox.eType.Simple
+                    .Type = FilterTextBox.eType.DropDownList
                     .IsShowAllIfOnlyOneLeft = True
                     .Height = ComboBoxHeight
                 End With
@@ -350,7 +350,7 @@ Partial Public Class frmEditZusatzBeobachtung
                 Daten.Clear()
                 Daten.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Qualitaet))
                 With cbx
-                    .Type = FilterTextBox.eType.Simple
+                    .Type = FilterTextBox.eType.DropDownList
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Qualitaet, True, 0, _ID_AddIn),
                                 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Qualitaet),
                                 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Qualitaet), Daten)
@@ -365,7 +365,7 @@ Partial Public Class frmEditZusatzBeobachtung
                 Daten.Clear()
                 Daten.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Quartiertyp))
                 With cbx
-                    .Type = FilterTextBox.eType.Simple
+                    .Type = FilterTextBox.eType.DropDownList
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Quartiertyp, True, ID_Kategorie_ComboBoxen, _ID_AddIn),
                                 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Quartiertyp),
                                 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Quartiertyp), Daten)
@@ -380,7 +380,7 @@ Partial Public Class frmEditZusatzBeobachtung
                 Daten.Clear()
                 Daten.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Reproduktion))
                 With cbx
-                    .Type = FilterTextBox.eType.Simple
+                    .Type = FilterTextBox.eType.DropDownList
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Reproduktion, True, ID_Kategorie_ComboBoxen, _ID_AddIn),
                                 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Reproduktion),
                                 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Reproduktion), Daten)
@@ -394,7 +394,7 @@ Partial Public Class frmEditZusatzBeobachtung
                 Daten.Clear()
                 Daten.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Revierstatus))
                 With cbx
-                    .Type = FilterTextBox.eType.Simple
+                    .Type = FilterTextBox.eType.DropDownList
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Revierstatus, True, ID_Kategorie_ComboBoxen, _ID_AddIn),
                                 _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Revierstatus),
                                 _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Revierstatus), Daten)
@@ -407,12 +407,12 @@ Partial Public Class frmEditZusatzBeobachtung
                 cbx = New FilterTextBox
                 ' Variable instanzieren und Eigenschaften setzen
                 Daten.Clear()
-                Daten.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Koordinatenherkunft))
+                Daten.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.ID_UF_59))
                 With cbx
-                    .Type = FilterTextBox.eType.Simple
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Koordinatenherkunft, True, ID_Kategorie_ComboBoxen, _ID_AddIn),
-                                _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Koordinatenherkunft),
-                                _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Koordinatenherkunft), Daten)
+                    .Type = FilterTextBox.eType.DropDownList
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.ID_UF_59, True, ID_Kategorie_ComboBoxen, _ID_AddIn),
+                                _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.ID_UF_59),
+                                _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.ID_UF_59), Daten)
                     .IsShowAllIfOnlyOneLeft = True
                     .Height = ComboBoxHeight
                 End With

@@ -140,7 +140,7 @@ Partial Public Class frmEditZusatzBeobachtung
 			Beobachtung.Set_GUID_Ort(GUID_Ort, False)
 
 			Select Case AddInType
-				Case clsEnums.eAddInType.AdInTyp_Biber
+				Case clsEnums.eAddInType.Biber
 					If _App.Optionen.AddInSettings.IsJahrAutomatisch = True Then
 						Beobachtung.Jahr = _App.Optionen.AddInSettings.Jahr
 					End If
@@ -167,9 +167,9 @@ Partial Public Class frmEditZusatzBeobachtung
 
 					End If
 
-				Case clsEnums.eAddInType.AdInTyp_Flatform
-					Beobachtung.ID_Nachweistyp = 7
-					Beobachtung.ID_Einheit = 4
+				' set aside: eAddInType has no AdInTyp_Flatform (the branch below with it): Case clsEnums.eAddInType.AdInTyp_Flatform
+					' Beobachtung.ID_Nachweistyp = 7
+					' Beobachtung.ID_Einheit = 4
 
 			End Select
 
@@ -295,7 +295,7 @@ Partial Public Class frmEditZusatzBeobachtung
 		SetFieldValue(eFields.WeitereBeobachter, NZ(Beobachtung.Zusatz_WeitereBeobachter, ""))
 
 		Select Case AddInType
-			Case clsEnums.eAddInType.AdInTyp_Fledermaus, clsEnums.eAddInType.AdInTyp_Haselmaus
+			Case clsEnums.eAddInType.Fledermaus, clsEnums.eAddInType.Haselmaus
 				_det = Beobachtung.Details.ItemByIDUF(55)
 				If _det IsNot Nothing Then
 					SetFieldValue(eFields.UF_55, _det.Wert)

@@ -66,19 +66,19 @@ Partial Public Class frmEditZusatzBeobachtung
             ' A Nothing field value leaves AnzahlMin untouched, but blank or non-numeric text
             ' clears it. This differs from the other counts below, which keep their old value on
             ' non-numeric input.
-            If IsNumber(S) = True Then Beobachtung.AnzahlMin = CInt(S) Else Beobachtung.AnzahlMin = Nothing
+            If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(S) = True Then Beobachtung.AnzahlMin = CInt(S) Else Beobachtung.AnzahlMin = Nothing
         End If
 
         S = GetFieldValue(eFields.Anzahl_Max)
         If S IsNot Nothing Then
-            If IsNumber(S) = True Then Beobachtung.AnzahlMax = CInt(S) Else Beobachtung.AnzahlMax = Nothing
+            If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(S) = True Then Beobachtung.AnzahlMax = CInt(S) Else Beobachtung.AnzahlMax = Nothing
         End If
 
         ' With no accuracy chosen, one is derived from the counts, but only while
         ' ID_GenauigkeitAnzahl is still 0. A minimum alone gives Genau and a maximum alone gives
         ' Ca, so an accuracy already on the record is never overwritten here.
         S = GetFieldValue(eFields.GenauigkeitAnzahl)
-        If IsNumber(S) = True Then
+        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(S) = True Then
             Beobachtung.ID_GenauigkeitAnzahl = CInt(S)
         Else
             If Beobachtung.AnzahlMin.HasValue = True Then
@@ -86,43 +86,43 @@ Partial Public Class frmEditZusatzBeobachtung
 
             End If
             If Beobachtung.AnzahlMax.HasValue = True Then
-                If Beobachtung.ID_GenauigkeitAnzahl = 0 Then Beobachtung.GenauigkeitAnzahl = eGenauigkeit_Anzahl.Ca
+                If Beobachtung.ID_GenauigkeitAnzahl = 0 Then Beobachtung.GenauigkeitAnzahl = eGenauigkeit_Anzahl.Schaetzung
 
             End If
         End If
 
         S = GetFieldValue(eFields.Anzahl_Adult)
-        If IsNumber(S) = True Then Beobachtung.AnzahlAdult = CInt(S)
+        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(S) = True Then Beobachtung.AnzahlAdult = CInt(S)
 
         S = GetFieldValue(eFields.Anzahl_Geschaetzt_Adult)
-        If IsNumber(S) = True Then Beobachtung.AnzahlGeschAdult = CInt(S)
+        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(S) = True Then Beobachtung.AnzahlGeschAdult = CInt(S)
 
         S = GetFieldValue(eFields.Anzahl_Geschaetzt_Gesamt)
-        If IsNumber(S) = True Then Beobachtung.AnzahlGeschGesamt = CInt(S)
+        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(S) = True Then Beobachtung.AnzahlGeschGesamt = CInt(S)
 
         S = GetFieldValue(eFields.Anzahl_Geschaetzt_Juvenil)
-        If IsNumber(S) = True Then Beobachtung.AnzahlGeschJuvenil = CInt(S)
+        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(S) = True Then Beobachtung.AnzahlGeschJuvenil = CInt(S)
 
         S = GetFieldValue(eFields.Anzahl_Juvenil)
-        If IsNumber(S) = True Then Beobachtung.AnzahlJuvenil = CInt(S)
+        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(S) = True Then Beobachtung.AnzahlJuvenil = CInt(S)
 
         S = GetFieldValue(eFields.Anzahl_Maennlich)
-        If IsNumber(S) = True Then Beobachtung.AnzahlMaennlich = CInt(S)
+        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(S) = True Then Beobachtung.AnzahlMaennlich = CInt(S)
 
         S = GetFieldValue(eFields.Anzahl_Totfunde_Adult)
-        If IsNumber(S) = True Then Beobachtung.AnzahlTFAdult = CInt(S)
+        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(S) = True Then Beobachtung.AnzahlTFAdult = CInt(S)
 
         S = GetFieldValue(eFields.Anzahl_Totfunde_Juvenil)
-        If IsNumber(S) = True Then Beobachtung.AnzahlTFJuvenil = CInt(S)
+        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(S) = True Then Beobachtung.AnzahlTFJuvenil = CInt(S)
 
         S = GetFieldValue(eFields.Anzahl_Weiblich)
-        If IsNumber(S) = True Then Beobachtung.AnzahlWeiblich = CInt(S)
+        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(S) = True Then Beobachtung.AnzahlWeiblich = CInt(S)
 
         S = GetFieldValue(eFields.Anzahl_Wiederfunde_Maennlich)
-        If IsNumber(S) = True Then Beobachtung.AnzahlWFMaennl = CInt(S)
+        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(S) = True Then Beobachtung.AnzahlWFMaennl = CInt(S)
 
         S = GetFieldValue(eFields.Anzahl_Wiederfunde_Weiblich)
-        If IsNumber(S) = True Then Beobachtung.AnzahlWFWeibl = CInt(S)
+        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(S) = True Then Beobachtung.AnzahlWFWeibl = CInt(S)
 
         S = GetFieldValue(eFields.Bemerkung)
         If S IsNot Nothing Then Beobachtung.Bemerkung = S
@@ -135,7 +135,7 @@ Partial Public Class frmEditZusatzBeobachtung
         If S IsNot Nothing Then Beobachtung.GUID_Beobachter = S
 
         S = GetFieldValue(eFields.Besatz)
-        If IsNumber(S) = True Then Beobachtung.ID_Besatz = CInt(S)
+        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(S) = True Then Beobachtung.ID_Besatz = CInt(S)
 
         S = GetFieldValue(eFields.Bestimmer)
         If S IsNot Nothing Then Beobachtung.GUID_Bestimmer = S
@@ -143,24 +143,24 @@ Partial Public Class frmEditZusatzBeobachtung
         S = GetFieldValue(eFields.Daumenlaenge)
         ' Points are turned into commas before CDbl_DE, so "12.5" and "12,5" reach it as the same
         ' string "12,5".
-        If IsNumber(S) = True Then Beobachtung.LenDaumen = CDbl_DE(S.Replace(".", ","))
+        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(S) = True Then Beobachtung.LenDaumen = CDbl_DE(S.Replace(".", ","))
 
         S = GetFieldValue(eFields.Details)
         If S IsNot Nothing Then Beobachtung.AnzahlDetails = S
 
         S = GetFieldValue(eFields.Einheit)
-        If IsNumber(S) = True Then Beobachtung.ID_Einheit = CInt(S)
+        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(S) = True Then Beobachtung.ID_Einheit = CInt(S)
 
 
         S = GetFieldValue(eFields.FundTyp)
-        If IsNumber(S) = True Then Beobachtung.ID_FundTyp = CInt(S)
+        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(S) = True Then Beobachtung.ID_FundTyp = CInt(S)
 
         S = GetFieldValue(eFields.Flag_Aggregiert)
         ' CBool on a numeric string gives False for "0" and True for any other number, e.g. "2".
-        If IsNumber(S) = True Then Beobachtung.Flag_Aggregiert = CBool(S)
+        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(S) = True Then Beobachtung.Flag_Aggregiert = CBool(S)
 
         S = GetFieldValue(eFields.Habitat)
-        If IsNumber(S) = True Then Beobachtung.ID_Habitat = CInt(S)
+        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(S) = True Then Beobachtung.ID_Habitat = CInt(S)
 
         ' A parseable date wins. Otherwise the Jahr text sets month and year. When the date field
         ' gives Nothing, Jahr is applied only if the record has no date yet.
@@ -180,42 +180,42 @@ Partial Public Class frmEditZusatzBeobachtung
         End If
 
         S = GetFieldValue(eFields.Laenge_5_Finger)
-        If IsNumber(S) = True Then Beobachtung.Len5Finger = CDbl_DE(S.Replace(".", ","))
+        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(S) = True Then Beobachtung.Len5Finger = CDbl_DE(S.Replace(".", ","))
 
         S = GetFieldValue(eFields.Masse)
-        If IsNumber(S) = True Then Beobachtung.Masse = CDbl_DE(S.Replace(".", ","))
+        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(S) = True Then Beobachtung.Masse = CDbl_DE(S.Replace(".", ","))
 
         S = GetFieldValue(eFields.Material)
-        If IsNumber(S) = True Then Beobachtung.ID_Material = CInt(S)
+        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(S) = True Then Beobachtung.ID_Material = CInt(S)
 
         S = GetFieldValue(eFields.Nachweistyp)
-        If IsNumber(S) = True Then Beobachtung.ID_Nachweistyp = CInt(S)
+        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(S) = True Then Beobachtung.ID_Nachweistyp = CInt(S)
 
         S = GetFieldValue(eFields.Verhalten)
-        If IsNumber(S) = True Then Beobachtung.ID_Verhalten = CInt(S)
+        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(S) = True Then Beobachtung.ID_Verhalten = CInt(S)
 
         S = GetFieldValue(eFields.Herkunft)
         If S IsNot Nothing Then Beobachtung.GUID_Herkunft = S
 
 
         S = GetFieldValue(eFields.Qualitaet)
-        If IsNumber(S) = True Then Beobachtung.ID_Qualitaet = CInt(S)
+        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(S) = True Then Beobachtung.ID_Qualitaet = CInt(S)
 
         S = GetFieldValue(eFields.Quartiertyp)
-        If IsNumber(S) = True Then Beobachtung.ID_Quartiertyp = CInt(S)
+        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(S) = True Then Beobachtung.ID_Quartiertyp = CInt(S)
 
         S = GetFieldValue(eFields.Reproduktion)
-        If IsNumber(S) = True Then Beobachtung.ID_Reproduktion = CInt(S)
+        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(S) = True Then Beobachtung.ID_Reproduktion = CInt(S)
 
 
         S = GetFieldValue(eFields.Revierstatus)
-        If IsNumber(S) = True Then Beobachtung.ID_Revierstatus = CInt(S)
+        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(S) = True Then Beobachtung.ID_Revierstatus = CInt(S)
 
         S = GetFieldValue(eFields.Ringnummer)
         If S IsNot Nothing Then Beobachtung.Ringnummer = S
 
         S = GetFieldValue(eFields.Unterarmlaenge)
-        If IsNumber(S) = True Then Beobachtung.LenUnterarm = CDbl_DE(S.Replace(".", ","))
+        If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(S) = True Then Beobachtung.LenUnterarm = CDbl_DE(S.Replace(".", ","))
 
         S = GetFieldValue(eFields.WeitereBeobachter)
         If S IsNot Nothing Then Beobachtung.Zusatz_WeitereBeobachter = S
@@ -242,12 +242,12 @@ Partial Public Class frmEditZusatzBeobachtung
                 Case eFields.UF_63, eFields.UF_62
                     If TypeOf myControl Is NORNERIO.Standard.Controls.FilterTextBox = False Then Exit Sub
                     Eing = CType(myControl, NORNERIO.Standard.Controls.FilterTextBox)
-                    _App.NetObjects.ComboBoxDatasets.ClearValues(Eing.DataTable, clsComboBoxDatasets.eComboDatasetTyp.User_4)
+                    _App.NetObjects.ComboBoxDatasets.ClearValues(Eing.DataTable, clsComboBoxDatasets.eComboDatasetTyp.DatenDetailFieldsUser)
 
                 Case eFields.Herkunft
                     If TypeOf myControl Is NORNERIO.Standard.Controls.FilterTextBox = False Then Exit Sub
                     Eing = CType(myControl, NORNERIO.Standard.Controls.FilterTextBox)
-                    _App.NetObjects.ComboBoxDatasets.ClearValues(Eing.DataTable, clsComboBoxDatasets.eComboDatasetTyp.referenz)
+                    _App.NetObjects.ComboBoxDatasets.ClearValues(Eing.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Herkunft)
             End Select
         Next
 
@@ -302,7 +302,7 @@ Partial Public Class frmEditZusatzBeobachtung
                 cmdLock.Visible = True
                 cmdLock.Checked = ButtonCheckState.Checked
                 If _App.UserRights.AllowLockItems And
-               _App.User.HasRights(eUserRights.Kartieren_Sperren) Then
+               _App.User.HasRights(eUserRights.eEditLockStatus) Then
                     cmdLock.ToolTipTitle = "Änderungsschutz aktiv, hier klicken um den Änderungsschutz auszuschalten"
                 Else
                     cmdLock.ToolTipTitle = "Änderungsschutz aktiv"
@@ -310,7 +310,7 @@ Partial Public Class frmEditZusatzBeobachtung
             Else
                 cmdLock.Checked = ButtonCheckState.Unchecked
                 If _App.UserRights.AllowLockItems And
-               _App.User.HasRights(eUserRights.Kartieren_Sperren) Then
+               _App.User.HasRights(eUserRights.eEditLockStatus) Then
                     cmdLock.ToolTipTitle = "Änderungsschutz nicht aktiv, hier klicken um den Änderungsschutz einzuschalten"
                     cmdLock.Visible = True
                 End If
@@ -319,7 +319,7 @@ Partial Public Class frmEditZusatzBeobachtung
 
         ' The general menu needs lock rights and a stored record.
         If _App.UserRights.AllowLockItems And
-           _App.User.HasRights(eUserRights.Kartieren_Sperren) And
+           _App.User.HasRights(eUserRights.eEditLockStatus) And
            GUID_Daten.Trim <> "" Then
             cmdAllgemeinMenu.Enabled = ButtonEnabled.True
         Else
@@ -386,7 +386,7 @@ Partial Public Class frmEditZusatzBeobachtung
     Private Function StoreDetails() As Boolean
 
         Select Case AddInType
-            Case eAddInType.Fledermaus, eAddInType.Netzfang
+            Case eAddInType.Fledermaus, eAddInType.Fledermaus
 
                 Dim S As String = GetFieldValue(eFields.UF_55)
                 If S IsNot Nothing Then
@@ -572,7 +572,7 @@ Partial Public Class frmEditZusatzBeobachtung
     ''' </summary>
     Private Sub cmdLock_Click(sender As System.Object, e As System.EventArgs) Handles cmdLock.Click
         If _App.UserRights.AllowLockItems And
-           _App.User.HasRights(eUserRights.Kartieren_Sperren) Then
+           _App.User.HasRights(eUserRights.eEditLockStatus) Then
             StoreData()
             SetNewLockStatus(Not IsLocked)
             RefreshEnabled()
@@ -591,7 +591,7 @@ Partial Public Class frmEditZusatzBeobachtung
         ' The lock menu items are updated only for stored records. Only the item that reverses the
         ' current state can be enabled.
         If GUID_Daten.Trim <> "" Then
-            HasPermission = _App.UserRights.AllowLockItems And _App.User.HasRights(eUserRights.Kartieren_Sperren)
+            HasPermission = _App.UserRights.AllowLockItems And _App.User.HasRights(eUserRights.eEditLockStatus)
             _ContextMenu_Allgemein.Items.Item(cMenu_Allgemein_Lock_Enable.ToString).Enabled = HasPermission And Not _IsLocked
             _ContextMenu_Allgemein.Items.Item(cMenu_Allgemein_Lock_Disable.ToString).Enabled = HasPermission And _IsLocked
         End If

@@ -411,11 +411,11 @@ Partial Public Class frmEditZusatzBeobachtung
     Public ReadOnly Property ID_Kategorie_ComboBoxen() As clsEnums.eKategorie
         Get
             Select Case AddInType
-                Case clsEnums.eAddInType.Erfassung
-                    Return _ID_Kategorie
+                ' set aside: eAddInType has no Erfassung (the branch below with it): Case clsEnums.eAddInType.Erfassung
+                    ' Return _ID_Kategorie
             End Select
 
-            If _ID_AddIn > 0 Then Return clsEnums.eKategorie.Null Else Return _ID_Kategorie
+            If _ID_AddIn > 0 Then Return clsEnums.eKategorie.Alle Else Return _ID_Kategorie
         End Get
     End Property
 
@@ -455,14 +455,14 @@ Partial Public Class frmEditZusatzBeobachtung
     Public ReadOnly Property CanEditBeobachtung As Boolean
         Get
             Select Case _ID_AddIn
-                Case clsEnums.eAddInType.Kartierungsgebiete
-                    Return False
+                ' set aside: eAddInType has no Kartierungsgebiete (the branch below with it): Case clsEnums.eAddInType.Kartierungsgebiete
+                    ' Return False
             End Select
 
             ' This reads the field, not the Beobachtung property, so it never creates the record
             ' itself. It returns False until something else has loaded it.
             If _Beobachtung Is Nothing Then Return False
-            If _Beobachtung.ID_Kategorie = clsEnums.eKategorie.Null Then Return False
+            If _Beobachtung.ID_Kategorie = clsEnums.eKategorie.Alle Then Return False
 
             If _App.CanEditFileDataBase = False Then Return False
 
@@ -470,12 +470,12 @@ Partial Public Class frmEditZusatzBeobachtung
             ' existing record must also be neither write-protected nor locked before the Write
             ' right is checked against its owner and origin.
             If Beobachtung_IsNew Then
-                Return _App.User.HasRights(clsEnums.eUserRights.Entry, "", "", "")
+                Return _App.User.HasRights(clsEnums.eUserRights.eAddNew, "", "", "")
             Else
                 If IsWriteProtected Then Return False
                 ' Reading IsLocked may query the lock list through FillDataExt.
                 If IsLocked Then Return False
-                Return _App.User.HasRights(clsEnums.eUserRights.Write,
+                Return _App.User.HasRights(clsEnums.eUserRights.eEdit,
                                             _Beobachtung.GUID_User,
                                             "",
                                             _Beobachtung.GUID_Herkunft)
@@ -489,7 +489,7 @@ Partial Public Class frmEditZusatzBeobachtung
     Public ReadOnly Property Beobachtung_IsNew As Boolean
         Get
             If _Beobachtung Is Nothing Then Return False
-            If _Beobachtung.ID_Kategorie = clsEnums.eKategorie.Null Then Return False
+            If _Beobachtung.ID_Kategorie = clsEnums.eKategorie.Alle Then Return False
             If GUID_Daten.Trim = "" Then Return True
             Return False
         End Get

@@ -13,6 +13,8 @@ Partial Public Class frmMain
         {eMenuConstants.cMenu_Modulauswahl_Importe, ShortcutBar.eModule.Importe},
         {eMenuConstants.cMenu_Modulauswahl_KorrekturElemente, ShortcutBar.eModule.KorrekturElemente},
         {eMenuConstants.cMenu_Modulauswahl_Eingabe, ShortcutBar.eModule.Eingabe},
+        {eMenuConstants.cMenu_Modulauswahl_Gruppenansicht, ShortcutBar.eModule.Gruppenansicht},
+        {eMenuConstants.cMenu_Modulauswahl_Auswertung, ShortcutBar.eModule.Auswertung},
         {eMenuConstants.cMenu_Modulauswahl_Etikettendruck, ShortcutBar.eModule.Etiketten},
         {eMenuConstants.cMenu_Modulauswahl_FileManager, ShortcutBar.eModule.FileManager},
         {eMenuConstants.cMenu_Modulauswahl_OrteGebiete, ShortcutBar.eModule.Orte},
@@ -20,6 +22,7 @@ Partial Public Class frmMain
         {eMenuConstants.cMenu_Modulauswahl_Karte, ShortcutBar.eModule.Karte},
         {eMenuConstants.cMenu_Modulauswahl_Liste, ShortcutBar.eModule.Liste},
         {eMenuConstants.cMenu_Modulauswahl_Stammdaten, ShortcutBar.eModule.Stammdaten},
+        {eMenuConstants.cMenu_Modulauswahl_Erweiterungen, ShortcutBar.eModule.Erweiterungen},
         {eMenuConstants.cMenu_Modulauswahl_WebTileKarte, ShortcutBar.eModule.WebTileKarte}}
 
     Public ReadOnly Property Navigator As ShortcutBar
@@ -68,6 +71,10 @@ Partial Public Class frmMain
         Select Case Modul
             Case ShortcutBar.eModule.Eingabe
                 Return New ctlEingabe With {.Application = _App}
+            Case ShortcutBar.eModule.Gruppenansicht
+                Return New ctlGruppe With {.Application = _App}
+            Case ShortcutBar.eModule.Auswertung
+                Return New ctlAnalysis With {.Application = _App}
             Case ShortcutBar.eModule.Etiketten
                 Dim Etiketten As New ctlEtiketten With {.Application = _App}
                 Etiketten.InitControl()
@@ -102,6 +109,8 @@ Partial Public Class frmMain
                 Dim Regionen As New ctlRegionen With {.Application = _App}
                 Regionen.Init()
                 Return Regionen
+            Case ShortcutBar.eModule.Erweiterungen
+                Return New ctlZusatzmodule With {.Application = _App}
         End Select
         Return Nothing
     End Function

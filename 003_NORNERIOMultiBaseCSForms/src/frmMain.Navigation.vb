@@ -19,6 +19,8 @@ Partial Public Class frmMain
             Dim Eingabe = CType(Page, ctlEingabe)
             AddHandler Eingabe.RefreshStatusBar, AddressOf RefreshStatusBar
             AddHandler Eingabe.ShowInMap, Sub(x, y, GUID_Ort, CanEdit) ShowInKarte(Eingabe.GUID_Daten)
+            AddHandler Eingabe.ShowGroup, AddressOf ShowGroup
+            AddHandler Eingabe.ShowAddIn, Sub(ID_AddIn, GUID_Daten) ShowAddIn(GUID_Daten)
         ElseIf TypeOf Page Is ctlMasterData Then
             AddHandler CType(Page, ctlMasterData).ShowInGMapMap, Sub(IDs)
                                                                      Dim Map = CType(Navigate(ShortcutBar.eModule.Karte), GMapMap)
@@ -30,6 +32,11 @@ Partial Public Class frmMain
             Dim Liste = CType(Page, ctlListe)
             AddHandler Liste.ShowEingabe, AddressOf ShowBeobachtung
             AddHandler Liste.ShowInMap, Sub(GUID_Daten, GUID_Ort) ShowInKarte(GUID_Daten)
+            AddHandler Liste.ShowGroup, AddressOf ShowGroup
+            AddHandler Liste.ShowAddIn, Sub(GUID_Daten, ID_AddIn) ShowAddIn(GUID_Daten)
+        ElseIf TypeOf Page Is ctlGruppe Then
+            AddHandler CType(Page, ctlGruppe).ShowDatensatz, AddressOf ShowBeobachtung
+            AddHandler CType(Page, ctlGruppe).ShowAddIn, Sub(GUID_Daten, ID_AddIn) ShowAddIn(GUID_Daten)
         ElseIf TypeOf Page Is ctlOrteUndGebiete Then
             AddHandler CType(Page, ctlOrteUndGebiete).ShowInGMapMap, Sub(ItemsKey, LayerKey)
                                                                          Dim Map = CType(Navigate(ShortcutBar.eModule.Karte), GMapMap)
@@ -45,6 +52,8 @@ Partial Public Class frmMain
             AddHandler Importe.SearchBeobachtungenWithKorrekturInformationen, Sub(GUIDs) SearchImports(BaseClasses.clsBeobachtungenList.eFilterModus.GUID_Import_KorrekturInformationen, GUIDs)
         ElseIf TypeOf Page Is FileManager Then
             AddHandler CType(Page, FileManager).RefreshStatusBar, AddressOf RefreshStatusBar
+        ElseIf TypeOf Page Is ctlAnalysis Then
+            AddHandler CType(Page, ctlAnalysis).RefreshStatusBar, AddressOf RefreshStatusBar
         ElseIf TypeOf Page Is GMapMap Then
             Dim Map = CType(Page, GMapMap)
             AddHandler Map.ShowBeobachtung, AddressOf ShowBeobachtung
@@ -55,6 +64,8 @@ Partial Public Class frmMain
             AddHandler Map.ShowBeobachtung, AddressOf ShowBeobachtung
             AddHandler Map.EditOrt, AddressOf EditOrt
             AddHandler Map.MapRefreshed, Sub() _ShortcutBar.SetMapLayers(ShortcutBar.eModule.WebTileKarte, Map.MapLayers)
+        ElseIf TypeOf Page Is ctlZusatzmodule Then
+            AddHandler CType(Page, ctlZusatzmodule).ShowDatensatz, AddressOf ShowBeobachtung
         End If
     End Sub
 
@@ -67,6 +78,11 @@ Partial Public Class frmMain
     ''' <summary>Shows an observation in the Eingabe page.</summary>
     Private Sub ShowBeobachtung(GUID_Daten As String)
         CType(Navigate(ShortcutBar.eModule.Eingabe), ctlEingabe).GUID_Daten = GUID_Daten
+    End Sub
+
+    ''' <summary>Shows an add-on observation in the Erweiterungen page.</summary>
+    Private Sub ShowAddIn(GUID_Daten As String)
+        CType(Navigate(ShortcutBar.eModule.Erweiterungen), ctlZusatzmodule).LoadBeobachtung(GUID_Daten)
     End Sub
 
     ''' <summary>Shows an observation as a layer of the map (Karte); a record not yet saved only opens the map.</summary>
@@ -85,6 +101,15 @@ Partial Public Class frmMain
 
     Private Sub _ShortcutBar_EingabeAddNew(ID_Kategorie As Integer, ID_Gruppe As Integer, ID_SpezielleGruppe As Integer) Handles _ShortcutBar.EingabeAddNew
         CType(Navigate(ShortcutBar.eModule.Eingabe), ctlEingabe).Beobachtung_AddNew(ID_Kategorie, ID_Gruppe, ID_SpezielleGruppe)
+    End Sub
+
+    Private Sub _ShortcutBar_GruppeAddNew() Handles _ShortcutBar.GruppeAddNew
+        CType(Navigate(ShortcutBar.eModule.Gruppenansicht), ctlGruppe).Group_AddNew()
+    End Sub
+
+    ''' <summary>Shows a group observation in the Gruppenansicht page.</summary>
+    Private Sub ShowGroup(GUID_Group As String)
+        CType(Navigate(ShortcutBar.eModule.Gruppenansicht), ctlGruppe).GUID_Group = GUID_Group
     End Sub
 
 #Region "Layer list of the map shown at present (Karte or WebTileKarte share the member names)"

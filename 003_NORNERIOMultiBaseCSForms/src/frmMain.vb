@@ -63,6 +63,7 @@ Partial Public Class frmMain
         MainMenuStrip = _Menu
 
         InitModules()
+        InitImportExport()
         RefreshStatusBar()
     End Sub
 
@@ -74,10 +75,10 @@ Partial Public Class frmMain
     Partial Private Sub ModuleMenu_Clicked(MenuItem As eMenuConstants)
     End Sub
 
-    Private Sub AddMenu(MenuItem As eMenuConstants, Caption As String)
+    Private Sub AddMenu(MenuItem As eMenuConstants, Caption As String, Optional Parent As ToolStripMenuItem = Nothing)
         Dim Item As New ToolStripMenuItem(Caption) With {.Tag = MenuItem, .Name = MenuItem.ToString}
         AddHandler Item.Click, Sub(sender, e) Menu_Clicked(CType(CType(sender, ToolStripItem).Tag, eMenuConstants))
-        _AppMenu.DropDownItems.Add(Item)
+        CType(If(Parent, _AppMenu), ToolStripMenuItem).DropDownItems.Add(Item)
     End Sub
 
     Public Sub Menu_Clicked(MenuItem As eMenuConstants)
@@ -127,6 +128,12 @@ Partial Public Class frmMain
 
             Case eMenuConstants.cMenu_AppMenu_Beenden
                 Close()
+
+            Case eMenuConstants.cMenu_Import_MBCE To eMenuConstants.cMenu_Import_DropDown_Fremdformate
+                ImportMenu_Clicked(MenuItem)
+
+            Case eMenuConstants.cMenu_Export_Modulauswahl To eMenuConstants.cMenu_Export_Dropdown_FFH
+                ExportMenu_Clicked(MenuItem)
 
             Case Else
                 ModuleMenu_Clicked(MenuItem)

@@ -290,7 +290,7 @@ Public Class clsBenchmarkTest
                 If (l_Str.ToString.Length > Application.Database.MaxQueryLength) Or i = l_Dataset.Tables(0).Rows.Count - 1 Then
                     l_Beobachtungen.WhereClause = "tblDaten.GUID_Daten IN (" & l_Str.ToString & ")"
                     l_Beobachtungen.OrderClause = "tblDaten.GUID_Ort"
-                    l_Beobachtungen.DatasetTyp = clsBeobachtungen.eDatasetTyp.ShapeExport
+                    l_Beobachtungen.DatasetTyp = clsBeobachtungen.eDatasetTyp.tblDatenWithJoinsAndOrtsdaten
                     ' Only reading Dataset with these clauses is measured per batch. The
                     ' result is not kept.
                     Dataset = l_Beobachtungen.Dataset
@@ -365,7 +365,7 @@ Public Class clsBenchmarkTest
 
             Dim l_Dataset As DataSet = Application.NetObjects.Access.GetDataSet(Application.Database.OLEDBConnection, "SELECT TOP 50 GUID_Ort FROM tblGeometrie WHERE Geometrietyp IN (3,5)", 0, False, Nothing)
             Dim l_Ort As clsOrt
-            Dim l_List As New List(Of DotSpatial.Topology.Geometry)
+            Dim l_List As New List(Of Geometry)
 
             ' Loading the locations and their geometries happens before SetStartTime, so only
             ' the projection loop below is measured.

@@ -287,7 +287,7 @@ Public Class clsDataFunctions
                         ' Only rows whose stored MTB or MTBQ differ from the computed values
                         ' are written. Date_Changed is formatted for the connection's SQL
                         ' dialect.
-                        Dim Raster As String = "UPDATE tblDaten SET MTB=" & oFundpunkt.TK25Raster & ",MTBQ=" & oFundpunkt.TK25Quadrant & ",Date_Changed=" & NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.FormatDate(Now, _App.Database.OLEDBConnection, False, False) & " WHERE ID_Daten=" & NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(al_Row.Item("ID_Daten"), 0)
+                        Dim Raster As String = "UPDATE tblDaten SET MTB=" & oFundpunkt.TK25Raster & ",MTBQ=" & oFundpunkt.TK25Quadrant & ",Date_Changed=" & NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.FormatDate(Now, _App.Database.OLEDBConnection, False) & " WHERE ID_Daten=" & NORNERIO.MultiBaseCS.BaseClasses.clsGlobalFunctions.NZ(al_Row.Item("ID_Daten"), 0)
                         _App.NetObjects.Access.Execute(_App.Database.OLEDBConnection, Raster, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction)
                     End If
 
@@ -340,7 +340,7 @@ Public Class clsDataFunctions
                     StopWork(False)
                     Return False
                 ElseIf sTempGUID_Ort.Trim <> "" Then
-                    oBeobachtung.GUID_Ort = sTempGUID_Ort
+                    oBeobachtung.Set_GUID_Ort(sTempGUID_Ort, oBeobachtung.Flag_Basisort)
                     oBeobachtung.Store(True)
                 End If
                 _Progress.PerformStep()

@@ -62,7 +62,7 @@ Public Class clsFunctions
         Dim oGeoNames As New clsGeoNames
 
         Try
-            Return oGeoNames.GetElevation(xWGS84, yWGS84)
+            Return oGeoNames.GetElevation(xWGS84, yWGS84, "")
         Catch ex As Exception
             Return 0
         End Try
@@ -81,7 +81,7 @@ Public Class clsFunctions
 
     Public Function GetApplicationGUID(AppName As String, Optional AppVersion As String = "") As String
         Try
-            Return Standard.Components.clsGlobalFunctions.GetApplicationGUID(AppName, AppVersion, Nothing)
+            Return Standard.Components.clsGlobalFunctions.GetApplicationGUID(AppName, AppVersion)
         Catch ex As Exception
             Return ""
         End Try
@@ -94,7 +94,7 @@ Public Class clsFunctions
     Public Function GetApplicationInstallDate(AppName As String, Optional AppVersion As String = "") As DateTime
         Try
             Dim InstallDate As DateTime?
-            Dim GUID As String = Standard.Components.clsGlobalFunctions.GetApplicationGUID(AppName, AppVersion, InstallDate)
+            Dim GUID As String = Standard.Components.clsGlobalFunctions.GetApplicationGUID(AppName, AppVersion)
             If InstallDate IsNot Nothing Then
                 Return CDate(InstallDate)
             Else

@@ -15,7 +15,7 @@ Public Class clsGroupList
     ''' <summary>
     ''' Enthält die Datensätze welche bearbeitet werden sollen
     ''' </summary>
-    Private _GUIDsDaten As New clsGUIDCollection
+    Private _GUIDsDaten As New clsGUIDCollection(_App)
     ''' <summary>
     ''' Fortschrittsdialog!
     ''' </summary>
@@ -563,7 +563,7 @@ Public Class clsGroupList
                     oBeobachtungen = New clsBeobachtungen(Me._App)
                     With oBeobachtungen
                         .WhereClause = "GUID_Daten IN (" & oSQL.ToString & ")"
-                        .DatasetTyp = clsBeobachtungen.eDatasetTyp.Gesamtdaten
+                        .DatasetTyp = clsBeobachtungen.eDatasetTyp.tblDatenWithJoinsAndOrtsdaten
                         oDataset = .Dataset
                     End With
                     ' When no dataset comes back, the batch is dropped and its GUIDs
@@ -833,7 +833,7 @@ Public Class clsGroupList
                     oBeobachtungen = New clsBeobachtungen(Me._App)
                     With oBeobachtungen
                         .WhereClause = "GUID_Daten IN (" & oSQL.ToString & ")"
-                        .DatasetTyp = clsBeobachtungen.eDatasetTyp.Gesamtdaten
+                        .DatasetTyp = clsBeobachtungen.eDatasetTyp.tblDatenWithJoinsAndOrtsdaten
                         oDataset = .Dataset
                     End With
                     If Not oDataset Is Nothing Then AddDataset(oDataset)

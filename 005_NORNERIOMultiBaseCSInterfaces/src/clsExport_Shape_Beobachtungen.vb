@@ -592,11 +592,11 @@ Friend Class clsExport_Shape_Beobachtungen
 
 					If iID_Toleranz > iGenauigkeit Then
 						Select Case Properties.FehlendeGenauigkeit
-							Case frmAssiExportShape.eRasterFehlendeGenauigkeit.NichtExportieren
+							Case Assistents.DevEx.frmAssiExportShape.eRasterFehlendeGenauigkeit.NoExport
 								_NumNoEnoughToleranz += 1
 								Continue For
-							Case frmAssiExportShape.eRasterFehlendeGenauigkeit.StandardGenauigkeit
-							Case frmAssiExportShape.eRasterFehlendeGenauigkeit.FehlendeGenauigkeit
+							Case Assistents.DevEx.frmAssiExportShape.eRasterFehlendeGenauigkeit.UseGenauigkeitFromExport
+							Case Assistents.DevEx.frmAssiExportShape.eRasterFehlendeGenauigkeit.UseToleranzFromBeobachtung
 								iGenauigkeit = iID_Toleranz
 								_NumUseToleranz += 1
 						End Select

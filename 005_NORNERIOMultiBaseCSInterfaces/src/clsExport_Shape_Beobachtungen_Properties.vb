@@ -1,9 +1,9 @@
-Imports NORNERIO.MultiBaseCS.Assistents.frmAssiExportShape
+Imports NORNERIO.MultiBaseCS.Assistents.DevEx.frmAssiExportShape
 Imports NORNERIO.MultiBaseCS.BaseClasses.clsEnums
 
 ''' <summary>
 ''' Settings for the Beobachtungen shape export. ShapeFieldList starts as Nothing. Genauigkeit
-''' defaults to Heimisch and FehlendeGenauigkeit to FeldnotizenVerwenden. IsUseVerwendung and
+''' defaults to Heimisch and FehlendeGenauigkeit to UseToleranzFromBeobachtung. IsUseVerwendung and
 ''' IsUseHerausgabe default to True, and IsExportBehoerdenintern and AddWorkerItems to False.
 ''' Geopackage_LayerName starts empty, so callers must supply a name or handle the empty case.
 ''' </summary>
@@ -55,7 +55,7 @@ Public Class clsExport_Shape_Beobachtungen_Properties
     ''' <value></value>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Property FehlendeGenauigkeit As eRasterFehlendeGenauigkeit = eRasterFehlendeGenauigkeit.FeldnotizenVerwenden
+    Public Property FehlendeGenauigkeit As eRasterFehlendeGenauigkeit = eRasterFehlendeGenauigkeit.UseToleranzFromBeobachtung
 
     ''' <summary>
     ''' Name des Layers im Geopackage

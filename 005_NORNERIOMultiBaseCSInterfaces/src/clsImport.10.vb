@@ -1027,21 +1027,21 @@ Partial Public Class clsImport
 						objResult = .StartImport()
 					End With
 
-				' set aside: clsImport_MBCS_MultiBaseCS not in the build: Case clsEnums.eImportTypes.MBCS_File, clsEnums.eImportTypes.MBCS_Online, clsEnums.eImportTypes.MBCS_UDL
-					' Me._Import_MBCS_MultiBaseCS = New clsImport_MBCS_MultiBaseCS(Application)
-					' With Me._Import_MBCS_MultiBaseCS
-						' .FileName = Me._FileName
-						' .GUID_User = Application.User.GUID_User
+				Case clsEnums.eImportTypes.MBCS_File, clsEnums.eImportTypes.MBCS_Online, clsEnums.eImportTypes.MBCS_UDL
+					Me._Import_MBCS_MultiBaseCS = New clsImport_MBCS_MultiBaseCS(Application)
+					With Me._Import_MBCS_MultiBaseCS
+						.FileName = Me._FileName
+						.GUID_User = Application.User.GUID_User
 
-						' If Me._Import IsNot Nothing Then
-							' .GUID_Import = Me._Import.GUID_Import
-						' End If
+						If Me._Import IsNot Nothing Then
+							.GUID_Import = Me._Import.GUID_Import
+						End If
 
-						' .ShowProgress = Me.ShowProgress
-						' .Properties = Me.Properties_Import_MBCS_MultiBaseCS
+						.ShowProgress = Me.ShowProgress
+						.Properties = Me.Properties_Import_MBCS_MultiBaseCS
 
-						' objResult = .StartImport()
-					' End With
+						objResult = .StartImport()
+					End With
 
 				' set aside: clsImport_Images not in the build: Case clsEnums.eImportTypes.Images
 					' Me._Import_Images = New clsImport_Images(Application)

@@ -18,7 +18,7 @@ Partial Public Class clsImport
     ''' </summary>
     ' set aside: clsImport_FischartenKataster not in the build: Private WithEvents _Import_FischartenKataster As clsImport_FischartenKataster
     Private WithEvents _Import_Excel_BatBase As clsImport_Excel_BatBase
-    ' set aside: clsImport_MBCS_MultiBaseCS not in the build: Private WithEvents _Import_MBCS_MultiBaseCS As clsImport_MBCS_MultiBaseCS
+    Private WithEvents _Import_MBCS_MultiBaseCS As clsImport_MBCS_MultiBaseCS
     ' set aside: clsImport_MBRef_Referenzlistenupdate not in the build: Private WithEvents _Import_MBRef As clsImport_MBRef_Referenzlistenupdate
     ' set aside: clsImport_WinArt not in the build: Private WithEvents _Import_WinArt As clsImport_WinArt
     ' set aside: clsImport_Insectis not in the build: Private WithEvents _Import_Insectis As clsImport_Insectis

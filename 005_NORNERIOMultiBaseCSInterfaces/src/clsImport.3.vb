@@ -186,17 +186,17 @@ Partial Public Class clsImport
                     Case eImportTypes.FischartenKataster
                         Application.AddLog(LogAction, _Action & ": " & "Fischartenkataster" & _Zeit_Text, "Importdatei: " & _FileName & ", " & NumWorkDone & " verarbeitet", -1, -1)
 
-                    ' set aside: clsImport_MBCS_MultiBaseCS not in the build: Case eImportTypes.MBCS_File
-                        ' ' MultiBaseCS imports pass the inserted and updated observation counts
-                        ' ' as the last two arguments. All other types pass -1 for both and put
-                        ' ' NumWorkDone into the text.
-                        ' Application.AddLog(LogAction, _Action & ": " & "MultiBaseCS-Datei" & _Zeit_Text, "Importdatei: " & _FileName, _Import_MBCS_MultiBaseCS.Counter_Inserted(eTables.tblDaten), _Import_MBCS_MultiBaseCS.Counter_Updated(eTables.tblDaten))
+                    Case eImportTypes.MBCS_File
+                        ' MultiBaseCS imports pass the inserted and updated observation counts
+                        ' as the last two arguments. All other types pass -1 for both and put
+                        ' NumWorkDone into the text.
+                        Application.AddLog(LogAction, _Action & ": " & "MultiBaseCS-Datei" & _Zeit_Text, "Importdatei: " & _FileName, _Import_MBCS_MultiBaseCS.Counter_Inserted(eTables.tblDaten), _Import_MBCS_MultiBaseCS.Counter_Updated(eTables.tblDaten))
 
-                    ' set aside: clsImport_MBCS_MultiBaseCS not in the build: Case eImportTypes.MBCS_UDL
-                        ' Application.AddLog(LogAction, _Action & ": " & "MultiBaseCS-Datenbank" & _Zeit_Text, "Importdatei: " & _FileName, _Import_MBCS_MultiBaseCS.Counter_Inserted(eTables.tblDaten), _Import_MBCS_MultiBaseCS.Counter_Updated(eTables.tblDaten))
+                    Case eImportTypes.MBCS_UDL
+                        Application.AddLog(LogAction, _Action & ": " & "MultiBaseCS-Datenbank" & _Zeit_Text, "Importdatei: " & _FileName, _Import_MBCS_MultiBaseCS.Counter_Inserted(eTables.tblDaten), _Import_MBCS_MultiBaseCS.Counter_Updated(eTables.tblDaten))
 
-                    ' set aside: clsImport_MBCS_MultiBaseCS not in the build: Case eImportTypes.MBCS_Online
-                        ' Application.AddLog(LogAction, _Action & ": " & "MultiBaseCS-Online-Speicher" & _Zeit_Text, "Speicher-ID: " & Properties_Import_MBCS_MultiBaseCS.MBCSStorage_ID_Storage, _Import_MBCS_MultiBaseCS.Counter_Inserted(eTables.tblDaten), _Import_MBCS_MultiBaseCS.Counter_Updated(eTables.tblDaten))
+                    Case eImportTypes.MBCS_Online
+                        Application.AddLog(LogAction, _Action & ": " & "MultiBaseCS-Online-Speicher" & _Zeit_Text, "Speicher-ID: " & Properties_Import_MBCS_MultiBaseCS.MBCSStorage_ID_Storage, _Import_MBCS_MultiBaseCS.Counter_Inserted(eTables.tblDaten), _Import_MBCS_MultiBaseCS.Counter_Updated(eTables.tblDaten))
 
                     Case eImportTypes.Images
                         Application.AddLog(LogAction, _Action & ": " & "Bilder und Dokumente" & _Zeit_Text, "Importdatei: " & _FileName & ", " & NumWorkDone & " verarbeitet", -1, -1)
@@ -287,10 +287,10 @@ Partial Public Class clsImport
 
             Select Case Type
 
-                ' set aside: clsImport_MBCS_MultiBaseCS not in the build: Case eImportTypes.MBCS_Online
-                    ' ' ImportComplete is called only after a completed online-storage import,
-                    ' ' and only after its log entry has been written.
-                    ' If _Import_Done = True Then _Import_MBCS_MultiBaseCS.ImportComplete()
+                Case eImportTypes.MBCS_Online
+                    ' ImportComplete is called only after a completed online-storage import,
+                    ' and only after its log entry has been written.
+                    If _Import_Done = True Then _Import_MBCS_MultiBaseCS.ImportComplete()
 
             End Select
 

@@ -257,16 +257,16 @@ Partial Public Class clsImport
 					_Application.AddLog(LogAction, "Import abgebrochen: Excel-Datei (Orte und Gebiete)" & DatenverlustString, "Importdatei: " & _FileName & ", " & NumWorkDone & " verarbeitet", -1, -1)
 				Case BaseClasses.clsEnums.eImportTypes.FischartenKataster
 					_Application.AddLog(LogAction, "Import abgebrochen: Fischartenkataster" & DatenverlustString, "Importdatei: " & _FileName & ", " & NumWorkDone & " verarbeitet", -1, -1)
-				' set aside: clsImport_MBCS_MultiBaseCS not in the build: Case BaseClasses.clsEnums.eImportTypes.MBCS_File
-					' ' The MBCS types pass the inserted and updated counts for Beobachtungen.
-					' ' All other cases pass -1 for both.
-					' _Application.AddLog(LogAction, "Import abgebrochen: MultiBaseCS-Datei" & DatenverlustString, "Importdatei: " & _FileName, _Import_MBCS_MultiBaseCS.Counter_Inserted(Tables.clsTables.eTables.tblDaten), _Import_MBCS_MultiBaseCS.Counter_Updated(Tables.clsTables.eTables.tblDaten))
-				' set aside: clsImport_MBCS_MultiBaseCS not in the build: Case BaseClasses.clsEnums.eImportTypes.MBCS_UDL
-					' _Application.AddLog(LogAction, "Import abgebrochen: MultiBaseCS-Datenbank" & DatenverlustString, "Importdatei: " & _FileName, _Import_MBCS_MultiBaseCS.Counter_Inserted(Tables.clsTables.eTables.tblDaten), _Import_MBCS_MultiBaseCS.Counter_Updated(Tables.clsTables.eTables.tblDaten))
-				' set aside: clsImport_MBCS_MultiBaseCS not in the build: Case BaseClasses.clsEnums.eImportTypes.MBCS_Online
-					' ' Remote storage has no local file, so the storage ID is logged instead of
-					' ' _FileName.
-					' _Application.AddLog(LogAction, "Import abgebrochen: MultiBaseCS-Online-Speicher" & DatenverlustString, "Speicher-ID: " & Properties_Import_MBCS_MultiBaseCS.MBCSStorage_ID_Storage, _Import_MBCS_MultiBaseCS.Counter_Inserted(Tables.clsTables.eTables.tblDaten), _Import_MBCS_MultiBaseCS.Counter_Updated(Tables.clsTables.eTables.tblDaten))
+				Case BaseClasses.clsEnums.eImportTypes.MBCS_File
+					' The MBCS types pass the inserted and updated counts for Beobachtungen.
+					' All other cases pass -1 for both.
+					_Application.AddLog(LogAction, "Import abgebrochen: MultiBaseCS-Datei" & DatenverlustString, "Importdatei: " & _FileName, _Import_MBCS_MultiBaseCS.Counter_Inserted(Tables.clsTables.eTables.tblDaten), _Import_MBCS_MultiBaseCS.Counter_Updated(Tables.clsTables.eTables.tblDaten))
+				Case BaseClasses.clsEnums.eImportTypes.MBCS_UDL
+					_Application.AddLog(LogAction, "Import abgebrochen: MultiBaseCS-Datenbank" & DatenverlustString, "Importdatei: " & _FileName, _Import_MBCS_MultiBaseCS.Counter_Inserted(Tables.clsTables.eTables.tblDaten), _Import_MBCS_MultiBaseCS.Counter_Updated(Tables.clsTables.eTables.tblDaten))
+				Case BaseClasses.clsEnums.eImportTypes.MBCS_Online
+					' Remote storage has no local file, so the storage ID is logged instead of
+					' _FileName.
+					_Application.AddLog(LogAction, "Import abgebrochen: MultiBaseCS-Online-Speicher" & DatenverlustString, "Speicher-ID: " & Properties_Import_MBCS_MultiBaseCS.MBCSStorage_ID_Storage, _Import_MBCS_MultiBaseCS.Counter_Inserted(Tables.clsTables.eTables.tblDaten), _Import_MBCS_MultiBaseCS.Counter_Updated(Tables.clsTables.eTables.tblDaten))
 				Case BaseClasses.clsEnums.eImportTypes.Images
 					_Application.AddLog(LogAction, "Import abgebrochen: Bilder und Dokumente" & DatenverlustString, "Importdatei: " & _FileName & ", " & NumWorkDone & " verarbeitet", -1, -1)
 				Case BaseClasses.clsEnums.eImportTypes.Shape_Orte

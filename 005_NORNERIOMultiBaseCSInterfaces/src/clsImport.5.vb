@@ -53,14 +53,14 @@ Partial Public Class clsImport
         Case eImportTypes.Excel_BatBase
           If _Import_Excel_BatBase Is Nothing Then Return New List(Of clsLogItem)
           Return _Import_Excel_BatBase.ImportErrors
-        ' set aside: clsImport_MBCS_MultiBaseCS not in the build: Case eImportTypes.MBCS_File
-          ' If _Import_MBCS_MultiBaseCS Is Nothing Then Return New List(Of clsLogItem)
-          ' Return _Import_MBCS_MultiBaseCS.ImportErrors
+        Case eImportTypes.MBCS_File
+          If _Import_MBCS_MultiBaseCS Is Nothing Then Return New List(Of clsLogItem)
+          Return _Import_MBCS_MultiBaseCS.ImportErrors
         ' Referenzlistenupdate has no importer of its own and reports the errors of the
         ' MultiBaseCS importer.
-        ' set aside: clsImport_MBCS_MultiBaseCS not in the build: Case eImportTypes.MBREF_Referenzlistenupdate
-          ' If _Import_MBCS_MultiBaseCS Is Nothing Then Return New List(Of clsLogItem)
-          ' Return _Import_MBCS_MultiBaseCS.ImportErrors
+        Case eImportTypes.MBREF_Referenzlistenupdate
+          If _Import_MBCS_MultiBaseCS Is Nothing Then Return New List(Of clsLogItem)
+          Return _Import_MBCS_MultiBaseCS.ImportErrors
         ' set aside: clsImport_Images not in the build: Case eImportTypes.Images
           ' If _Import_Images Is Nothing Then Return New List(Of clsLogItem)
           ' Return _Import_Images.ImportErrors

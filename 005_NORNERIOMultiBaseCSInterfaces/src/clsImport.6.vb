@@ -24,25 +24,25 @@ Partial Public Class clsImport
                 ' These three types read the Informations list straight from the MultiBaseCS
                 ' importer. ImportStat has no case for them and would return an empty
                 ' statistic, which would leave the table without rows.
-                ' set aside: clsImport_MBCS_MultiBaseCS not in the build: Case eImportTypes.MBCS_File, eImportTypes.MBCS_MultiBaseCS_Update, eImportTypes.Files_MBCS_Surfaces
-                    ' 'Global-Informationen
-                    ' DC = New DataColumn("Information", System.Type.GetType("System.String"))
-                    ' ' The column is added even when the importer is missing or has no
-                    ' ' informations. The result is then a one-column table with zero rows.
-                    ' DT.Columns.Add(DC)
+                Case eImportTypes.MBCS_File, eImportTypes.MBCS_UDL, eImportTypes.MBCS_Online
+                    'Global-Informationen
+                    DC = New DataColumn("Information", System.Type.GetType("System.String"))
+                    ' The column is added even when the importer is missing or has no
+                    ' informations. The result is then a one-column table with zero rows.
+                    DT.Columns.Add(DC)
 
 
-                    ' If _Import_MBCS_MultiBaseCS IsNot Nothing Then
-                        ' If _Import_MBCS_MultiBaseCS.Informations.Count > 0 Then
+                    If _Import_MBCS_MultiBaseCS IsNot Nothing Then
+                        If _Import_MBCS_MultiBaseCS.Informations.Count > 0 Then
 
-                            ' For Each S As String In _Import_MBCS_MultiBaseCS.Informations
-                                ' DR = DT.Rows.Add()
-                                ' With DR
-                                    ' .Item("Information") = S
-                                ' End With
-                            ' Next
-                        ' End If
-                    ' End If
+                            For Each S As String In _Import_MBCS_MultiBaseCS.Informations
+                                DR = DT.Rows.Add()
+                                With DR
+                                    .Item("Information") = S
+                                End With
+                            Next
+                        End If
+                    End If
 
 
                 ' The column layout depends on which lists hold entries. With extended
@@ -396,11 +396,11 @@ Partial Public Class clsImport
                     Return _Import_Excel_BatBase.WorkState
 
                 ' All three MultiBaseCS types read one shared importer.
-                ' set aside: clsImport_MBCS_MultiBaseCS not in the build: Case eImportTypes.MBCS_File, eImportTypes.MBCS_MultiBaseCS_Update, eImportTypes.Files_MBCS_Surfaces
-                    ' If _Import_MBCS_MultiBaseCS Is Nothing Then
-                        ' Return clsEnums.eImportState.NoImport
-                    ' End If
-                    ' Return _Import_MBCS_MultiBaseCS.WorkState
+                Case eImportTypes.MBCS_File, eImportTypes.MBCS_UDL, eImportTypes.MBCS_Online
+                    If _Import_MBCS_MultiBaseCS Is Nothing Then
+                        Return clsEnums.eImportState.NoImport
+                    End If
+                    Return _Import_MBCS_MultiBaseCS.WorkState
 
                 ' set aside: clsImport_Images not in the build: Case eImportTypes.Images
                     ' If _Import_Images Is Nothing Then
@@ -553,18 +553,18 @@ Partial Public Class clsImport
                 ' These three MultiBaseCS types are separate cases with identical bodies that
                 ' all write the one shared importer, matching the combined case in the getter.
                 ' A change to one of them has to be made to all three.
-                ' set aside: clsImport_MBCS_MultiBaseCS not in the build: Case eImportTypes.MBCS_File
-                    ' If _Import_MBCS_MultiBaseCS IsNot Nothing Then
-                        ' _Import_MBCS_MultiBaseCS.WorkState = value
-                    ' End If
-                ' set aside: clsImport_MBCS_MultiBaseCS not in the build: Case eImportTypes.MBCS_MultiBaseCS_Update
-                    ' If _Import_MBCS_MultiBaseCS IsNot Nothing Then
-                        ' _Import_MBCS_MultiBaseCS.WorkState = value
-                    ' End If
-                ' set aside: clsImport_MBCS_MultiBaseCS not in the build: Case eImportTypes.Files_MBCS_Surfaces
-                    ' If _Import_MBCS_MultiBaseCS IsNot Nothing Then
-                        ' _Import_MBCS_MultiBaseCS.WorkState = value
-                    ' End If
+                Case eImportTypes.MBCS_File
+                    If _Import_MBCS_MultiBaseCS IsNot Nothing Then
+                        _Import_MBCS_MultiBaseCS.WorkState = value
+                    End If
+                Case eImportTypes.MBCS_UDL
+                    If _Import_MBCS_MultiBaseCS IsNot Nothing Then
+                        _Import_MBCS_MultiBaseCS.WorkState = value
+                    End If
+                Case eImportTypes.MBCS_Online
+                    If _Import_MBCS_MultiBaseCS IsNot Nothing Then
+                        _Import_MBCS_MultiBaseCS.WorkState = value
+                    End If
                 ' set aside: clsImport_Images not in the build: Case eImportTypes.Images
                     ' If _Import_Images IsNot Nothing Then
                         ' _Import_Images.WorkState = value

@@ -93,49 +93,49 @@ Partial Public Class clsImport
 
                 End With
 
-            ' set aside: Assistents.frmAssiImportFileBeobachtungen not in the build: Case BaseClasses.clsEnums.eImportTypes.FILE_Beobachtungen
+            Case BaseClasses.clsEnums.eImportTypes.FILE_Beobachtungen
 
-                ' Dim ass As New Assistents.frmAssiImportFileBeobachtungen(Application)
-                ' With ass
-                    ' If .ShowDialog(Application.System.MainWindow) = DialogResult.OK Then
+                Dim ass As New Assistents.DevEx.frmAssiImportFileBeobachtungen(Application)
+                With ass
+                    If .ShowDialog(Application.System.MainWindow) = DialogResult.OK Then
 
-                        ' _FileName = .Filename
+                        _FileName = .Filename
 
-                        ' Properties_Import_File_Beobachtungen.CreateOrtszuordnung = .CreateOrtszuordnung
-                        ' Properties_Import_File_Beobachtungen.FieldMapping = .FieldMapping
-                        ' Properties_Import_File_Beobachtungen.ValueMapping = .ValueMapping
-                        ' Properties_Import_File_Beobachtungen.FieldName_EPSG = .FieldName_EPSG
-                        ' Properties_Import_File_Beobachtungen.FieldName_MTB = .FieldName_MTB
-                        ' Properties_Import_File_Beobachtungen.FieldName_MTBQ = .FieldName_MTBQ
-                        ' Properties_Import_File_Beobachtungen.FieldName_Raster = .FieldName_Raster
-                        ' Properties_Import_File_Beobachtungen.FieldName_Toleranz = .FieldName_Toleranz
-                        ' Properties_Import_File_Beobachtungen.FieldName_X = .FieldName_X
-                        ' Properties_Import_File_Beobachtungen.FieldName_Y = .FieldName_Y
-                        ' Properties_Import_File_Beobachtungen.FieldName_Biotop = .FieldName_Biotop
-                        ' Properties_Import_File_Beobachtungen.FieldName_GUID_Ort = .FieldName_GUID_Ort
-                        ' Properties_Import_File_Beobachtungen.FieldName_Hoehe = .FieldName_Hoehe
-                        ' Properties_Import_File_Beobachtungen.FieldName_Ortsbezeichnung = .FieldName_Ortsbezeichnung
-                        ' Properties_Import_File_Beobachtungen.FieldName_OrtsbezeichnungZusatz = .FieldName_OrtsbezeichnungZusatz
-                        ' Properties_Import_File_Beobachtungen.FieldName_Region = .FieldName_Region
-                        ' Properties_Import_File_Beobachtungen.Import_DataTable = .Import_DataTable
-                        ' Properties_Import_File_Beobachtungen.Import_Features = .Import_Features
-                        ' Properties_Import_File_Beobachtungen.Standard_EPSG = .Standard_EPSG
-                        ' Properties_Import_File_Beobachtungen.Standard_ID_Toleranz = .Standard_ID_Toleranz
-                        ' Properties_Import_File_Beobachtungen.TableName = .TableName
-                        ' Properties_Import_File_Beobachtungen.EscapeOptimizeBeobachterNames = .EscapeOptimizeBeobachterNames
-                        ' ' Set to True whatever the dialog holds, so items without coordinates are
-                        ' ' imported as well.
-                        ' Properties_Import_File_Beobachtungen.ImportItemsWithoutCoords = True
+                        Properties_Import_File_Beobachtungen.CreateOrtszuordnung = .CreateOrtszuordnung
+                        Properties_Import_File_Beobachtungen.FieldMapping = .FieldMapping
+                        Properties_Import_File_Beobachtungen.ValueMapping = .ValueMapping
+                        Properties_Import_File_Beobachtungen.FieldName_EPSG = .FieldName_EPSG
+                        Properties_Import_File_Beobachtungen.FieldName_MTB = .FieldName_MTB
+                        Properties_Import_File_Beobachtungen.FieldName_MTBQ = .FieldName_MTBQ
+                        Properties_Import_File_Beobachtungen.FieldName_Raster = .FieldName_Raster
+                        Properties_Import_File_Beobachtungen.FieldName_Toleranz = .FieldName_Toleranz
+                        Properties_Import_File_Beobachtungen.FieldName_X = .FieldName_X
+                        Properties_Import_File_Beobachtungen.FieldName_Y = .FieldName_Y
+                        Properties_Import_File_Beobachtungen.FieldName_Biotop = .FieldName_Biotop
+                        Properties_Import_File_Beobachtungen.FieldName_GUID_Ort = .FieldName_GUID_Ort
+                        Properties_Import_File_Beobachtungen.FieldName_Hoehe = .FieldName_Hoehe
+                        Properties_Import_File_Beobachtungen.FieldName_Ortsbezeichnung = .FieldName_Ortsbezeichnung
+                        Properties_Import_File_Beobachtungen.FieldName_OrtsbezeichnungZusatz = .FieldName_OrtsbezeichnungZusatz
+                        Properties_Import_File_Beobachtungen.FieldName_Region = .FieldName_Region
+                        Properties_Import_File_Beobachtungen.Import_DataTable = .Import_DataTable
+                        Properties_Import_File_Beobachtungen.Import_Features = .Import_Features
+                        Properties_Import_File_Beobachtungen.Standard_EPSG = .Standard_EPSG
+                        Properties_Import_File_Beobachtungen.Standard_ID_Toleranz = .Standard_ID_Toleranz
+                        Properties_Import_File_Beobachtungen.TableName = .TableName
+                        Properties_Import_File_Beobachtungen.EscapeOptimizeBeobachterNames = .EscapeOptimizeBeobachterNames
+                        ' Set to True whatever the dialog holds, so items without coordinates are
+                        ' imported as well.
+                        Properties_Import_File_Beobachtungen.ImportItemsWithoutCoords = True
 
-                        ' Return True
+                        Return True
 
-                    ' Else
-                        ' Application.BusyEnd("Import")
-                        ' Return False
+                    Else
+                        Application.BusyEnd("Import")
+                        Return False
 
-                    ' End If
+                    End If
 
-                ' End With
+                End With
 
 
             Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eImportTypes.FischartenKataster

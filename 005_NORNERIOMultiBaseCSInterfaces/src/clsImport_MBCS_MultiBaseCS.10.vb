@@ -40,9 +40,9 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
         Dim RowsProBlock = 0
 
         Select Case oTable
-            Case clsTables.eTables.Objekte_Links_FeatureClasses
-                ' Bei dieser Tabelle keine Datensätze einfügen, diese werden bei den jeweiligen Objekttabellen eingefügt
-                Return True
+            ' set aside: eTables declares no Objekte_Links_FeatureClasses (table of another product): Case clsTables.eTables.Objekte_Links_FeatureClasses
+                ' ' Bei dieser Tabelle keine Datensätze einfügen, diese werden bei den jeweiligen Objekttabellen eingefügt
+                ' Return True
         End Select
 
         GUIDArray = GUIDs_Insert(oTable)
@@ -244,7 +244,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
         If oDataSet.Tables.Count = 0 Then Return True
 
         Select Case nTable
-            Case clsTables.eTables.FFHLRTBewertung
+            Case clsTables.eTables.tblFFHLRTBewertung
                 GUIDs.Clear()
                 ' Existing assessments with the same KBS LRT, LRT, year and location but a
                 ' different GUID are deleted, so the incoming assessment replaces them. A row
@@ -295,7 +295,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
 
                 Next
 
-            Case clsTables.eTables.FFHBewertung
+            Case clsTables.eTables.tblFFHBewertung
                 GUIDs.Clear()
                 If _ExistsData_FFHBewertung.Rows.Count > 0 Then
                     For Each Row As DataRow In oDataSet.Tables(0).Rows
@@ -340,34 +340,34 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
 
             ' For these tables, existing rows with an incoming GUID are deleted first, so the
             ' insert acts as a replace. Nothing is deleted when the table has no GUID field name.
-            Case clsTables.eTables.Fotodokumentation, clsTables.eTables.FotodokumentationText,
-                clsTables.eTables.Tag_Leistungskatalog, clsTables.eTables.Tag_Fremdleistungen,
-                clsTables.eTables.FloraHabitatFotos, clsTables.eTables.BiotopFotos, clsTables.eTables.Maßnahmen_Fotos,
-                clsTables.eTables.Vorlagen_LV, clsTables.eTables.Vorlagen_LV_Leistungspositionen,
-                clsTables.eTables.tblVegetationsaufnahmen, clsTables.eTables.tblVegetationsaufnahmenArten,
-                clsTables.eTables.DGGNFotos, clsTables.eTables.DGGNBaumdatenFotos, clsTables.eTables.tblArbeitsvorschlage_Infotext, clsTables.eTables.tblArbeitsvorschlage_Katalog, clsTables.eTables.tblBiototypen_Arten, clsTables.eTables.tblBestand_Strauch_Zfl, clsTables.eTables.tblBestand_Art, clsTables.eTables.tblMassnahmeneinheiten_Katalog, clsTables.eTables.tblMassnahmennummern
+            ' set aside: eTables declares none of these tables (tables of another product): Case clsTables.eTables.Fotodokumentation, clsTables.eTables.FotodokumentationText,
+                ' clsTables.eTables.Tag_Leistungskatalog, clsTables.eTables.Tag_Fremdleistungen,
+                ' clsTables.eTables.FloraHabitatFotos, clsTables.eTables.BiotopFotos, clsTables.eTables.Maßnahmen_Fotos,
+                ' clsTables.eTables.Vorlagen_LV, clsTables.eTables.Vorlagen_LV_Leistungspositionen,
+                ' clsTables.eTables.tblVegetationsaufnahmen, clsTables.eTables.tblVegetationsaufnahmenArten,
+                ' clsTables.eTables.DGGNFotos, clsTables.eTables.DGGNBaumdatenFotos, clsTables.eTables.tblArbeitsvorschlage_Infotext, clsTables.eTables.tblArbeitsvorschlage_Katalog, clsTables.eTables.tblBiototypen_Arten, clsTables.eTables.tblBestand_Strauch_Zfl, clsTables.eTables.tblBestand_Art, clsTables.eTables.tblMassnahmeneinheiten_Katalog, clsTables.eTables.tblMassnahmennummern
 
-                If Not Me.Item(nTable).GUIDFieldName.Trim = "" Then
-                    'delete...
-                    For i = 0 To oDataSet.Tables(0).Rows.Count - 1
-                        GUID = NZ(oDataSet.Tables(0).Rows.Item(i).Item(Me.Item(nTable).GUIDFieldName), "").ToString()
-                        If GUID_Empty(GUID) Then Continue For
+                ' If Not Me.Item(nTable).GUIDFieldName.Trim = "" Then
+                    ' 'delete...
+                    ' For i = 0 To oDataSet.Tables(0).Rows.Count - 1
+                        ' GUID = NZ(oDataSet.Tables(0).Rows.Item(i).Item(Me.Item(nTable).GUIDFieldName), "").ToString()
+                        ' If GUID_Empty(GUID) Then Continue For
 
-                        If InsertString.Length > 0 Then InsertString.Append(",")
-                        InsertString.Append(FormatGUID(GUID, Application.Database.OLEDBConnection, ",", True))
+                        ' If InsertString.Length > 0 Then InsertString.Append(",")
+                        ' InsertString.Append(FormatGUID(GUID, Application.Database.OLEDBConnection, ",", True))
 
-                        ' The margin of 100 keeps the statement below MaxQueryLength. The check at
-                        ' the last index also fires when the last row's GUID was skipped.
-                        If InsertString.Length >= Application.Database.MaxQueryLength - 100 OrElse i = oDataSet.Tables(0).Rows.Count - 1 Then
-                            ' Needed because every GUID in the final block may have been empty.
-                            If InsertString.Length > 0 Then
-                                Application.Database.Execute("DELETE FROM " & Me.Item(nTable).TableName & " WHERE " & Me.Item(nTable).GUIDFieldName & " IN (" & InsertString.ToString & ")")
-                            End If
-                            InsertString.Clear()
-                        End If
+                        ' ' The margin of 100 keeps the statement below MaxQueryLength. The check at
+                        ' ' the last index also fires when the last row's GUID was skipped.
+                        ' If InsertString.Length >= Application.Database.MaxQueryLength - 100 OrElse i = oDataSet.Tables(0).Rows.Count - 1 Then
+                            ' ' Needed because every GUID in the final block may have been empty.
+                            ' If InsertString.Length > 0 Then
+                                ' Application.Database.Execute("DELETE FROM " & Me.Item(nTable).TableName & " WHERE " & Me.Item(nTable).GUIDFieldName & " IN (" & InsertString.ToString & ")")
+                            ' End If
+                            ' InsertString.Clear()
+                        ' End If
 
-                    Next
-                End If
+                    ' Next
+                ' End If
 
         End Select
 

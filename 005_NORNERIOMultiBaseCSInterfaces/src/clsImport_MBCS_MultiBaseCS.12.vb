@@ -83,7 +83,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
             If DeleteExistingRows Then
 
                 Select Case oTable
-                    Case clsTables.eTables.Details
+                    Case clsTables.eTables.tblDetails
                         For Each oRow As DataRow In oDataTable.Rows
                             sTest = NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(oRow("GUID_Daten"), "").ToString, Application.Database.OLEDBConnection, ",", True)
                             If Not CB_GUID_Daten.Contains(sTest) Then
@@ -99,7 +99,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                         Next
                         Application.NetObjects.Access.Execute(Application.Database.OLEDBConnection, "DELETE FROM tblDetails WHERE GUID_Daten IN (" & sValues.ToString & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True)
                         sValues.Clear()
-                    Case clsTables.eTables.DatenAnzahl
+                    Case clsTables.eTables.tblDatenAnzahl
                         For Each oRow As DataRow In oDataTable.Rows
                             sTest = NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(oRow("GUID_Daten"), "").ToString, Application.Database.OLEDBConnection, ",", True)
                             If Not CB_GUID_Daten.Contains(sTest) Then
@@ -115,7 +115,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                         Next
                         Application.NetObjects.Access.Execute(Application.Database.OLEDBConnection, "DELETE FROM tblDatenAnzahl WHERE GUID_Daten IN (" & sValues.ToString & ")", Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, True)
                         sValues.Clear()
-                    Case clsTables.eTables.Geometrie_Details
+                    Case clsTables.eTables.tblGeometrieDetails
                         For Each oRow As DataRow In oDataTable.Rows
                             sTest = NORNERIO.Standard.Components.clsGlobalFunctions.FormatGUID(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(oRow("GUID_Ort"), "").ToString, Application.Database.OLEDBConnection, ",", True)
                             If Not CB_GUID_Daten.Contains(sTest) Then
@@ -168,9 +168,9 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                     Case "Flag_Beringung".ToLower, "Anzahl".ToLower
 
                         Select Case oTable
-                            Case clsTables.eTables.Daten
+                            Case clsTables.eTables.tblDaten
                                 Continue For
-                            Case clsTables.eTables.Path_Daten
+                            Case clsTables.eTables.tblDaten
                                 Continue For
                         End Select
 
@@ -188,16 +188,16 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
 
             'GUID_Import
             Select Case oTable
-                Case clsTables.eTables.Daten,
-                    clsTables.eTables.Path_Daten,
-                    clsTables.eTables.Ort,
-                    clsTables.eTables.Atlas,
-                    clsTables.eTables.Beobachter,
-                    clsTables.eTables.Herkunft,
-                    clsTables.eTables.Aufnahme,
-                    clsTables.eTables.Bewertung,
-                    clsTables.eTables.Bewertung_Details,
-                    clsTables.eTables.Sammlung
+                Case clsTables.eTables.tblDaten,
+                    clsTables.eTables.tblDaten,
+                    clsTables.eTables.tblGeometrie,
+                    clsTables.eTables.tblAtlas,
+                    clsTables.eTables.tblBeobachter,
+                    clsTables.eTables.tblHerkunft,
+                    clsTables.eTables.tblAufnahme,
+                    clsTables.eTables.tblFFHBewertung,
+                    clsTables.eTables.tblFFHLRTBewertung,
+                    clsTables.eTables.tblSammlung
 
                     rowIndex += 1
 
@@ -211,7 +211,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
 
             'Flag_LastImport
             Select Case oTable
-                Case clsTables.eTables.Path_Daten
+                Case clsTables.eTables.tblDaten
                     rowIndex += 1
 
                     If rowIndex = 1 Then
@@ -223,7 +223,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
 
             'Flag_Service
             Select Case oTable
-                Case clsTables.eTables.Path_Daten
+                Case clsTables.eTables.tblDaten
                     rowIndex += 1
 
                     If rowIndex = 1 Then
@@ -310,7 +310,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
 
                 'Ist es Beringung
                 Select Case oTable
-                    Case clsTables.eTables.Path_Daten, clsTables.eTables.Daten
+                    Case clsTables.eTables.tblDaten, clsTables.eTables.tblDaten
                         Select Case CType(CInt(NZ(oRow("ID_AddIn"), 0)), eAddInType)
                             Case eAddInType.BatBase
                                 If NZ(oRow("Ringnummer"), "").ToString.Trim <> "" Then
@@ -385,7 +385,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                                         End If
                                 End Select
                         End Select
-                    Case clsTables.eTables.Synonyme
+                    Case clsTables.eTables.tblRingnummerAlias
                         Select Case NZ(oRow("ID_AliasTyp"), 0)
                             Case 524, 525
                                 sZentrale = NZ(oRow("Zentrale"), "").ToString.Trim
@@ -420,10 +420,10 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                                 End If
                         End Select
 
-                    Case clsTables.eTables.Ort
+                    Case clsTables.eTables.tblGeometrie
                         sValue = CStr(NZ(oRow("xMinBBox"), ""))
                         If Not BoolZahlOutOfBBoxValue Then
-                            If Not IsNumber(sValue) Then
+                            If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(sValue) Then
                                 BoolZahlOutOfBBoxValue = True
                             Else
                                 If CDbl_DE(sValue) > 200 Then
@@ -433,7 +433,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                         End If
                         sValue = CStr(NZ(oRow("yMinBBox"), ""))
                         If Not BoolZahlOutOfBBoxValue Then
-                            If Not IsNumber(sValue) Then
+                            If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(sValue) Then
                                 BoolZahlOutOfBBoxValue = True
                             Else
                                 If CDbl_DE(sValue) > 200 Then
@@ -443,7 +443,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                         End If
                         sValue = CStr(NZ(oRow("xMaxBBox"), ""))
                         If Not BoolZahlOutOfBBoxValue Then
-                            If Not IsNumber(sValue) Then
+                            If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(sValue) Then
                                 BoolZahlOutOfBBoxValue = True
                             Else
                                 If CDbl_DE(sValue) > 200 Then
@@ -453,7 +453,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                         End If
                         sValue = CStr(NZ(oRow("yMaxBBox"), ""))
                         If Not BoolZahlOutOfBBoxValue Then
-                            If Not IsNumber(sValue) Then
+                            If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(sValue) Then
                                 BoolZahlOutOfBBoxValue = True
                             Else
                                 If CDbl_DE(sValue) > 200 Then
@@ -477,9 +477,9 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                     Select Case oColumn.ColumnName.Trim.ToLower
                         Case "Flag_Beringung".ToLower, "Anzahl".ToLower
                             Select Case oTable
-                                Case clsTables.eTables.Daten
+                                Case clsTables.eTables.tblDaten
                                     Continue For
-                                Case clsTables.eTables.Path_Daten
+                                Case clsTables.eTables.tblDaten
                                     Continue For
                             End Select
 
@@ -491,7 +491,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
 
                             sValue = "0"
 
-                            If oTable = clsTables.eTables.Path_Daten And Properties.SetFlagSyncToTrue Then
+                            If oTable = clsTables.eTables.tblDaten And Properties.SetFlagSyncToTrue Then
                                 sValue = "1"
                             End If
 
@@ -502,7 +502,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                         Case "WKB".ToLower
 
                             Select Case oTable
-                                Case clsTables.eTables.Ort
+                                Case clsTables.eTables.tblGeometrie
 
                                     sWKB = FormatGUID_Std(NZ(oRow("GUID_Ort"), "").ToString)
 
@@ -531,27 +531,27 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
 
                     'ID_Value in Beziehungen eintragen
                     Select Case oTable
-                        Case clsTables.eTables.Atlas
+                        Case clsTables.eTables.tblAtlas
                             If oColumn.ColumnName.Trim.ToLower = "ID_Atlas".Trim.ToLower Then
                                 sValue = CStr(IDValue)
                             End If
-                        Case clsTables.eTables.Regionen
+                        Case clsTables.eTables.tblRegionen
                             If oColumn.ColumnName.Trim.ToLower = "ID_Region".Trim.ToLower Then
                                 sValue = CStr(IDValue)
                             End If
-                        Case clsTables.eTables.Sammlung
+                        Case clsTables.eTables.tblSammlung
                             If oColumn.ColumnName.Trim.ToLower = "ID_Sammlung".Trim.ToLower Then
                                 sValue = CStr(IDValue)
                             End If
-                        Case clsTables.eTables.Herkunft
+                        Case clsTables.eTables.tblHerkunft
                             If oColumn.ColumnName.Trim.ToLower = "ID_Herkunft".Trim.ToLower Then
                                 sValue = CStr(IDValue)
                             End If
-                        Case clsTables.eTables.Beobachter
+                        Case clsTables.eTables.tblBeobachter
                             If oColumn.ColumnName.Trim.ToLower = "ID_Beobachter".Trim.ToLower Then
                                 sValue = CStr(IDValue)
                             End If
-                        Case clsTables.eTables.Ort
+                        Case clsTables.eTables.tblGeometrie
                             Select Case oColumn.ColumnName.Trim.ToLower
                                 Case "ID_Ort".ToLower
                                     sValue = CStr(IDValue)
@@ -571,34 +571,34 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                                         sValue = NZ(oRow(oColumn.ColumnName), "").ToString.Replace(",", ".")
                                     End If
                             End Select
-                        Case clsTables.eTables.Path_Daten
+                        Case clsTables.eTables.tblDaten
                             If oColumn.ColumnName.Trim.ToLower = "ID_Daten".Trim.ToLower Then
                                 sValue = CStr(IDValue)
                             End If
-                        Case clsTables.eTables.Aufnahme
+                        Case clsTables.eTables.tblAufnahme
                             If oColumn.ColumnName.Trim.ToLower = "ID_Aufnahme".Trim.ToLower Then
                                 sValue = CStr(IDValue)
                             End If
-                        Case clsTables.eTables.Monitoring
+                        Case clsTables.eTables.tblMonitoringDaten
                             If oColumn.ColumnName.Trim.ToLower = "ID_MonitoringDaten".Trim.ToLower Then
                                 sValue = CStr(IDValue)
                             End If
-                        Case clsTables.eTables.Bewertung
+                        Case clsTables.eTables.tblFFHBewertung
                             If oColumn.ColumnName.Trim.ToLower = "ID_Bewertung".Trim.ToLower Then
                                 sValue = CStr(IDValue)
                             End If
-                        Case clsTables.eTables.Bewertung_Details
+                        Case clsTables.eTables.tblFFHLRTBewertung
                             If oColumn.ColumnName.Trim.ToLower = "ID_Bewertung".Trim.ToLower Then
                                 sValue = CStr(IDValue)
                             End If
-                        Case clsTables.eTables.Literatur
+                        Case clsTables.eTables.tblLiteratur
                             If oColumn.ColumnName.Trim.ToLower = "ID_Literatur".Trim.ToLower Then
                                 sValue = CStr(IDValue)
                             End If
-                        Case clsTables.eTables.Mapping
-                            If oColumn.ColumnName.Trim.ToLower = "ID_Mapping".Trim.ToLower Then
-                                sValue = CStr(IDValue)
-                            End If
+                        ' set aside: eTables declares no Mapping (table of another version): Case clsTables.eTables.Mapping
+                            ' If oColumn.ColumnName.Trim.ToLower = "ID_Mapping".Trim.ToLower Then
+                                ' sValue = CStr(IDValue)
+                            ' End If
                     End Select
 
                     If sValue = "####" Then
@@ -639,7 +639,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                                 sValue = CStr(NORNERIO.Standard.Components.clsGlobalFunctions.FormatBoolean(CBool(NZ(oRow(oColumn.ColumnName), 0)), Application.Database.OLEDBConnection))
                             Case Else
 
-                                sValue = NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oRow(oColumn.ColumnName).ToString, True, False, "", Application.Database.DBMS, clsFunctions.IsUnicodeField(Me(oTable).TableName, oColumn.ColumnName), False, False)
+                                sValue = NORNERIO.Standard.Components.clsGlobalFunctions.FormatValue(oRow(oColumn.ColumnName).ToString, True, False, "", Application.Database.DBMS, Tables.clsFunctions.IsUnicodeField(Me(oTable).TableName, oColumn.ColumnName), False, False)
                                 sValue = sValue.Replace(ChrW(0), "")
 
                                 Select Case Application.Database.DBMS
@@ -664,16 +664,16 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                 Next
 
                 Select Case oTable
-                    Case clsTables.eTables.Daten,
-                        clsTables.eTables.Path_Daten,
-                        clsTables.eTables.Ort,
-                        clsTables.eTables.Atlas,
-                        clsTables.eTables.Beobachter,
-                        clsTables.eTables.Herkunft,
-                        clsTables.eTables.Aufnahme,
-                        clsTables.eTables.Bewertung,
-                        clsTables.eTables.Bewertung_Details,
-                        clsTables.eTables.Sammlung
+                    Case clsTables.eTables.tblDaten,
+                        clsTables.eTables.tblDaten,
+                        clsTables.eTables.tblGeometrie,
+                        clsTables.eTables.tblAtlas,
+                        clsTables.eTables.tblBeobachter,
+                        clsTables.eTables.tblHerkunft,
+                        clsTables.eTables.tblAufnahme,
+                        clsTables.eTables.tblFFHBewertung,
+                        clsTables.eTables.tblFFHLRTBewertung,
+                        clsTables.eTables.tblSammlung
 
                         If sValues.ToString.Trim = "" Then
                             sValues.Append(FormatGUID(GUID_Import, Application.Database.OLEDBConnection, ",", True))
@@ -685,7 +685,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
 
                 'Flag_LastImport
                 Select Case oTable
-                    Case clsTables.eTables.Path_Daten
+                    Case clsTables.eTables.tblDaten
                         If sValues.ToString.Trim = "" Then
                             sValues.Append("1")
                         Else
@@ -695,7 +695,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
 
                 'Flag_Service
                 Select Case oTable
-                    Case clsTables.eTables.Path_Daten
+                    Case clsTables.eTables.tblDaten
                         If Properties.SetFlagSyncToTrue Then
                             If sValues.ToString.Trim = "" Then
                                 sValues.Append("1")

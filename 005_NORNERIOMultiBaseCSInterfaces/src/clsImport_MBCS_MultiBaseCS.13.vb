@@ -22,7 +22,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
 #Region " Members ... "
 
     Private _FileName As String = ""
-    Private _Func As clsFunctions = Nothing
+    Private _Func As BaseClasses.clsFunctions = Nothing
     Private _Storage As clsStorage = Nothing
     Private _BatBaseFunctions As clsBatBaseFunctions = Nothing
     Private _BirdBaseFunctions As clsBirdBaseFunctions = Nothing
@@ -41,7 +41,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
     Private _LocksTemporarilyDisabled As Boolean = False
     Private _GUIDs_TempDisabled As List(Of String) = New List(Of String)
     Private _GUIDs_Inserted As List(Of String) = New List(Of String)
-    Private _GUIDs_Inserted_Table As clsTables.eTables = clsTables.eTables.Unkown
+    Private _GUIDs_Inserted_Table As clsTables.eTables
     Private _Informations As New List(Of String)
     Private _GUIDs_Replace As New Generic.Dictionary(Of String, String)
     Private _Counter_Inserted As New Generic.Dictionary(Of clsTables.eTables, Integer)

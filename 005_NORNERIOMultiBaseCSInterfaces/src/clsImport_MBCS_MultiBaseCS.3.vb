@@ -24,7 +24,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
         SetProgressValues(100, 0)
         SetProgressText(Me(oTable).TableName & ": Stelle Importdaten zusammen")
         Select Case oTable
-            Case clsTables.eTables.FFH_Bewertung
+            Case clsTables.eTables.tblFFHBewertung
                 ' The FFH assessments are only collected when FFH_ImportData is set. Otherwise
                 ' this case adds no keys and still returns True.
                 If Properties.FFH_ImportData Then
@@ -79,7 +79,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                     End If
                 End If
 
-            Case clsTables.eTables.FFH_LRT_Bewertung
+            Case clsTables.eTables.tblFFHLRTBewertung
                 If Properties.FFH_ImportData Then
                     sb.Clear()
                     s = ""
@@ -117,7 +117,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                     End If
                 End If
 
-            Case clsTables.eTables.Daten
+            Case clsTables.eTables.tblDaten
                 ' The filter is trimmed first, so a filter of only spaces counts as no filter.
                 If Properties.FilterText.Trim = "" Then
                     ods = GetGUIDDataset("tblDaten", "GUID_Daten", "", "", "")
@@ -127,7 +127,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                     If Not AddGUIDsToGUIDCollection(oTable, ods, "GUID_Daten", True) Then Return False
                 End If
 
-            Case clsTables.eTables.Geometrie
+            Case clsTables.eTables.tblGeometrie
                 ' With UsedOrte, places come from the filtered tblDaten rows plus the places of
                 ' the already collected Aufnahme, Herkunft and FFH records.
                 If Properties.UsedOrte Then
@@ -145,16 +145,16 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                     ' The counts read collections filled by earlier calls for Aufnahme, Herkunft
                     ' and the two FFH tables. This case does not fill them itself. The owning
                     ' places are only found if those tables were collected before Geometrie.
-                    I += GUIDs(clsTables.eTables.Aufnahme).QuerysForDataTable.Count
-                    I += GUIDs(clsTables.eTables.Herkunft).QuerysForDataTable.Count
-                    I += GUIDs(clsTables.eTables.FFH_Bewertung).QuerysForDataTable.Count
-                    I += GUIDs(clsTables.eTables.FFH_LRT_Bewertung).QuerysForDataTable.Count
+                    I += GUIDs(clsTables.eTables.tblAufnahme).QuerysForDataTable.Count
+                    I += GUIDs(clsTables.eTables.tblHerkunft).QuerysForDataTable.Count
+                    I += GUIDs(clsTables.eTables.tblFFHBewertung).QuerysForDataTable.Count
+                    I += GUIDs(clsTables.eTables.tblFFHLRTBewertung).QuerysForDataTable.Count
                     SetProgressValues(I, 0)
                     ' A Dataset import walks the QuerysForDataTable batches. Every other import
                     ' type walks the Querys batches of the same collections.
                     Select Case ImportType
                         Case eImportType.Dataset
-                            For Each s In GUIDs(clsTables.eTables.Aufnahme).QuerysForDataTable
+                            For Each s In GUIDs(clsTables.eTables.tblAufnahme).QuerysForDataTable
                                 ods = GetGUIDDataset("tblAufnahme", "GUID_Ort", "GUID_Aufnahme IN (" & s & ")", "GUID_Aufnahme IN (" & s & ")", "GUID_Aufnahme IN (" & s & ")")
                                 If Not AddGUIDsToGUIDCollection(oTable, ods, "GUID_Ort", False) Then Return False
                                 PerformProgressStep()
@@ -168,7 +168,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                                     Return False
                                 End If
                             Next
-                            For Each s In GUIDs(clsTables.eTables.Herkunft).QuerysForDataTable
+                            For Each s In GUIDs(clsTables.eTables.tblHerkunft).QuerysForDataTable
                                 ods = GetGUIDDataset("tblHerkunft", "GUID_Ort", "GUID_Herkunft IN (" & s & ")", "GUID_Herkunft IN (" & s & ")", "GUID_Herkunft IN (" & s & ")")
                                 If Not AddGUIDsToGUIDCollection(oTable, ods, "GUID_Ort", False) Then Return False
                                 PerformProgressStep()
@@ -178,7 +178,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                                     Return False
                                 End If
                             Next
-                            For Each s In GUIDs(clsTables.eTables.FFH_Bewertung).QuerysForDataTable
+                            For Each s In GUIDs(clsTables.eTables.tblFFHBewertung).QuerysForDataTable
                                 ods = GetGUIDDataset("tblFFHBewertung", "GUID_Ort", "GUID_Bewertung IN (" & s & ")", "GUID_Bewertung IN (" & s & ")", "GUID_Bewertung IN (" & s & ")")
                                 If Not AddGUIDsToGUIDCollection(oTable, ods, "GUID_Ort", False) Then Return False
                                 PerformProgressStep()
@@ -188,7 +188,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                                     Return False
                                 End If
                             Next
-                            For Each s In GUIDs(clsTables.eTables.FFH_LRT_Bewertung).QuerysForDataTable
+                            For Each s In GUIDs(clsTables.eTables.tblFFHLRTBewertung).QuerysForDataTable
                                 ods = GetGUIDDataset("tblFFHLRTBewertung", "GUID_Ort", "GUID_Bewertung IN (" & s & ")", "GUID_Bewertung IN (" & s & ")", "GUID_Bewertung IN (" & s & ")")
                                 If Not AddGUIDsToGUIDCollection(oTable, ods, "GUID_Ort", False) Then Return False
                                 PerformProgressStep()
@@ -199,7 +199,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                                 End If
                             Next
                         Case Else
-                            For Each s In GUIDs(clsTables.eTables.Aufnahme).Querys
+                            For Each s In GUIDs(clsTables.eTables.tblAufnahme).Querys
                                 ods = GetGUIDDataset("tblAufnahme", "GUID_Ort", "GUID_Aufnahme IN (" & s & ")", "GUID_Aufnahme IN (" & s & ")", "GUID_Aufnahme IN (" & s & ")")
                                 If Not AddGUIDsToGUIDCollection(oTable, ods, "GUID_Ort", False) Then Return False
                                 PerformProgressStep()
@@ -209,7 +209,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                                     Return False
                                 End If
                             Next
-                            For Each s In GUIDs(clsTables.eTables.Herkunft).Querys
+                            For Each s In GUIDs(clsTables.eTables.tblHerkunft).Querys
                                 ods = GetGUIDDataset("tblHerkunft", "GUID_Ort", "GUID_Herkunft IN (" & s & ")", "GUID_Herkunft IN (" & s & ")", "GUID_Herkunft IN (" & s & ")")
                                 If Not AddGUIDsToGUIDCollection(oTable, ods, "GUID_Ort", False) Then Return False
                                 PerformProgressStep()
@@ -219,7 +219,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                                     Return False
                                 End If
                             Next
-                            For Each s In GUIDs(clsTables.eTables.FFH_Bewertung).Querys
+                            For Each s In GUIDs(clsTables.eTables.tblFFHBewertung).Querys
                                 ods = GetGUIDDataset("tblFFHBewertung", "GUID_Ort", "GUID_Bewertung IN (" & s & ")", "GUID_Bewertung IN (" & s & ")", "GUID_Bewertung IN (" & s & ")")
                                 If Not AddGUIDsToGUIDCollection(oTable, ods, "GUID_Ort", False) Then Return False
                                 PerformProgressStep()
@@ -229,7 +229,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                                     Return False
                                 End If
                             Next
-                            For Each s In GUIDs(clsTables.eTables.FFH_LRT_Bewertung).Querys
+                            For Each s In GUIDs(clsTables.eTables.tblFFHLRTBewertung).Querys
                                 ods = GetGUIDDataset("tblFFHLRTBewertung", "GUID_Ort", "GUID_Bewertung IN (" & s & ")", "GUID_Bewertung IN (" & s & ")", "GUID_Bewertung IN (" & s & ")")
                                 If Not AddGUIDsToGUIDCollection(oTable, ods, "GUID_Ort", False) Then Return False
                                 PerformProgressStep()
@@ -251,16 +251,16 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                     If Not AddGUIDsToGUIDCollection(oTable, ods, "GUID_Ort", True) Then Return False
                 End If
 
-            Case clsTables.eTables.Regionen
+            Case clsTables.eTables.tblRegionen
                 If Properties.UsedRegionen Then
                     ' Regions are reached only through the Geometrie keys, so Geometrie must
                     ' already be collected. Each batch of place keys is looked up in
                     ' tblGeometrieRegionMapping.
-                    I = GUIDs(clsTables.eTables.Geometrie).QuerysForDataTable.Count
+                    I = GUIDs(clsTables.eTables.tblGeometrie).QuerysForDataTable.Count
                     SetProgressValues(I, 0)
                     Select Case ImportType
                         Case eImportType.Dataset
-                            For Each s In GUIDs(clsTables.eTables.Geometrie).QuerysForDataTable
+                            For Each s In GUIDs(clsTables.eTables.tblGeometrie).QuerysForDataTable
                                 ods = GetGUIDDataset("tblGeometrieRegionMapping", "GUID_Region", "GUID_Ort IN (" & s & ")", "GUID_Ort IN (" & s & ")", "GUID_Ort IN (" & s & ")")
                                 If Not AddGUIDsToGUIDCollection(oTable, ods, "GUID_Region", False) Then Return False
                                 PerformProgressStep()
@@ -271,7 +271,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                                 End If
                             Next
                         Case Else
-                            For Each s In GUIDs(clsTables.eTables.Geometrie).Querys
+                            For Each s In GUIDs(clsTables.eTables.tblGeometrie).Querys
                                 ods = GetGUIDDataset("tblGeometrieRegionMapping", "GUID_Region", "GUID_Ort IN (" & s & ")", "GUID_Ort IN (" & s & ")", "GUID_Ort IN (" & s & ")")
                                 If Not AddGUIDsToGUIDCollection(oTable, ods, "GUID_Region", False) Then Return False
                                 PerformProgressStep()
@@ -291,7 +291,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                     If Not AddGUIDsToGUIDCollection(oTable, ods, "GUID_Region", True) Then Return False
                 End If
 
-            Case clsTables.eTables.Atlas
+            Case clsTables.eTables.tblAtlas
                 ' With UsedAtlas, only atlas entries referenced by the filtered tblDaten rows are
                 ' taken. Otherwise every row of tblAtlas is taken.
                 If Properties.UsedAtlas Then
@@ -307,7 +307,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                     If Not AddGUIDsToGUIDCollection(oTable, ods, "GUID_Atlas", True) Then Return False
                 End If
 
-            Case clsTables.eTables.Sammlung
+            Case clsTables.eTables.tblSammlung
                 ' With UsedSammlung, only collections referenced by the filtered tblDaten rows are
                 ' taken. Otherwise every row of tblSammlung is taken.
                 If Properties.UsedSammlung Then
@@ -323,7 +323,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                     If Not AddGUIDsToGUIDCollection(oTable, ods, "GUID_Sammlung", True) Then Return False
                 End If
 
-            Case clsTables.eTables.Beobachter
+            Case clsTables.eTables.tblBeobachter
                 ' With UsedBeobachter, persons come from three tblDaten columns, observer,
                 ' identifier and checker, all added to the Beobachter collection.
                 If Properties.UsedBeobachter Then
@@ -347,14 +347,14 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                     ' The batch counts come from Aufnahme, Geometrie and the FFH collections, so
                     ' those must be collected before Beobachter. Geometrie contributes one
                     ' progress step per batch even though four columns are read for it.
-                    I = I + GUIDs(clsTables.eTables.Aufnahme).QuerysForDataTable.Count
-                    I = I + GUIDs(clsTables.eTables.Geometrie).QuerysForDataTable.Count
-                    I = I + GUIDs(clsTables.eTables.FFH_Bewertung).QuerysForDataTable.Count
-                    I = I + GUIDs(clsTables.eTables.FFH_LRT_Bewertung).QuerysForDataTable.Count
+                    I = I + GUIDs(clsTables.eTables.tblAufnahme).QuerysForDataTable.Count
+                    I = I + GUIDs(clsTables.eTables.tblGeometrie).QuerysForDataTable.Count
+                    I = I + GUIDs(clsTables.eTables.tblFFHBewertung).QuerysForDataTable.Count
+                    I = I + GUIDs(clsTables.eTables.tblFFHLRTBewertung).QuerysForDataTable.Count
                     SetProgressValues(I, 0)
                     Select Case ImportType
                         Case eImportType.Dataset
-                            For Each s In GUIDs(clsTables.eTables.Aufnahme).QuerysForDataTable
+                            For Each s In GUIDs(clsTables.eTables.tblAufnahme).QuerysForDataTable
                                 ods = GetGUIDDataset("tblAufnahme", "GUID_Beobachter", "GUID_Aufnahme IN (" & s & ")", "GUID_Aufnahme IN (" & s & ")", "GUID_Aufnahme IN (" & s & ")")
                                 If Not AddGUIDsToGUIDCollection(oTable, ods, "GUID_Beobachter", False) Then Return False
                                 PerformProgressStep()
@@ -364,7 +364,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                                     Return False
                                 End If
                             Next
-                            For Each s In GUIDs(clsTables.eTables.Geometrie).QuerysForDataTable
+                            For Each s In GUIDs(clsTables.eTables.tblGeometrie).QuerysForDataTable
                                 ' Four person columns of tblGeometrie are read for each batch of
                                 ' place keys, one query per column. All four are added to the
                                 ' Beobachter collection.
@@ -383,7 +383,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                                     Return False
                                 End If
                             Next
-                            For Each s In GUIDs(clsTables.eTables.FFH_Bewertung).QuerysForDataTable
+                            For Each s In GUIDs(clsTables.eTables.tblFFHBewertung).QuerysForDataTable
                                 ods = GetGUIDDataset("tblFFHBewertung", "GUID_Beobachter", "GUID_Bewertung IN (" & s & ")", "GUID_Bewertung IN (" & s & ")", "GUID_Bewertung IN (" & s & ")")
                                 If Not AddGUIDsToGUIDCollection(oTable, ods, "GUID_Beobachter", False) Then Return False
                                 PerformProgressStep()
@@ -393,7 +393,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                                     Return False
                                 End If
                             Next
-                            For Each s In GUIDs(clsTables.eTables.FFH_LRT_Bewertung).QuerysForDataTable
+                            For Each s In GUIDs(clsTables.eTables.tblFFHLRTBewertung).QuerysForDataTable
                                 ods = GetGUIDDataset("tblFFHLRTBewertung", "GUID_Beobachter", "GUID_Bewertung IN (" & s & ")", "GUID_Bewertung IN (" & s & ")", "GUID_Bewertung IN (" & s & ")")
                                 If Not AddGUIDsToGUIDCollection(oTable, ods, "GUID_Beobachter", False) Then Return False
                                 PerformProgressStep()
@@ -404,7 +404,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                                 End If
                             Next
                         Case Else
-                            For Each s In GUIDs(clsTables.eTables.Aufnahme).Querys
+                            For Each s In GUIDs(clsTables.eTables.tblAufnahme).Querys
                                 ods = GetGUIDDataset("tblAufnahme", "GUID_Beobachter", "GUID_Aufnahme IN (" & s & ")", "GUID_Aufnahme IN (" & s & ")", "GUID_Aufnahme IN (" & s & ")")
                                 If Not AddGUIDsToGUIDCollection(oTable, ods, "GUID_Beobachter", False) Then Return False
                                 PerformProgressStep()
@@ -414,7 +414,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                                     Return False
                                 End If
                             Next
-                            For Each s In GUIDs(clsTables.eTables.Geometrie).Querys
+                            For Each s In GUIDs(clsTables.eTables.tblGeometrie).Querys
                                 ods = GetGUIDDataset("tblGeometrie", "GUID_Betreuer", "GUID_Ort IN (" & s & ")", "GUID_Ort IN (" & s & ")", "GUID_Ort IN (" & s & ")")
                                 If Not AddGUIDsToGUIDCollection(oTable, ods, "GUID_Betreuer", False) Then Return False
                                 ods = GetGUIDDataset("tblGeometrie", "GUID_Paechter", "GUID_Ort IN (" & s & ")", "GUID_Ort IN (" & s & ")", "GUID_Ort IN (" & s & ")")
@@ -430,7 +430,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                                     Return False
                                 End If
                             Next
-                            For Each s In GUIDs(clsTables.eTables.FFH_Bewertung).Querys
+                            For Each s In GUIDs(clsTables.eTables.tblFFHBewertung).Querys
                                 ods = GetGUIDDataset("tblFFHBewertung", "GUID_Beobachter", "GUID_Bewertung IN (" & s & ")", "GUID_Bewertung IN (" & s & ")", "GUID_Bewertung IN (" & s & ")")
                                 If Not AddGUIDsToGUIDCollection(oTable, ods, "GUID_Beobachter", False) Then Return False
                                 PerformProgressStep()
@@ -440,7 +440,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                                     Return False
                                 End If
                             Next
-                            For Each s In GUIDs(clsTables.eTables.FFH_LRT_Bewertung).Querys
+                            For Each s In GUIDs(clsTables.eTables.tblFFHLRTBewertung).Querys
                                 ods = GetGUIDDataset("tblFFHLRTBewertung", "GUID_Beobachter", "GUID_Bewertung IN (" & s & ")", "GUID_Bewertung IN (" & s & ")", "GUID_Bewertung IN (" & s & ")")
                                 If Not AddGUIDsToGUIDCollection(oTable, ods, "GUID_Beobachter", False) Then Return False
                                 PerformProgressStep()
@@ -459,7 +459,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
 
             ' Aufnahme keys are not read from tblAufnahme but from the GUID_Group column of the
             ' filtered tblDaten rows.
-            Case clsTables.eTables.Aufnahme
+            Case clsTables.eTables.tblAufnahme
                 If Properties.FilterText.Trim = "" Then
                     ods = GetGUIDDataset("tblDaten", "GUID_Group", "", "", "")
                     If Not AddGUIDsToGUIDCollection(oTable, ods, "GUID_Group", True) Then Return False
@@ -468,7 +468,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                     If Not AddGUIDsToGUIDCollection(oTable, ods, "GUID_Group", True) Then Return False
                 End If
 
-            Case clsTables.eTables.Herkunft
+            Case clsTables.eTables.tblHerkunft
                 ' With UsedHerkunft, origins come from the filtered tblDaten rows. Otherwise every
                 ' row of tblHerkunft is taken.
                 If Properties.UsedHerkunft Then
@@ -484,7 +484,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                     If Not AddGUIDsToGUIDCollection(oTable, ods, "GUID_Herkunft", True) Then Return False
                 End If
 
-            Case clsTables.eTables.Bilddokumentation
+            Case clsTables.eTables.tblFiles
                 ' For a Dataset import, files are found batch by batch through the collected keys
                 ' of Daten, Geometrie, TimeLine and GeometrieJournal. Other import types read the
                 ' Daten files through a join instead.
@@ -492,13 +492,13 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                     Case eImportType.Dataset
                         ' The TimeLine and GeometrieJournal counts are taken here, before the
                         ' Geometrie loop below adds to those collections.
-                        I = GUIDs(clsTables.eTables.Daten).QuerysForDataTable.Count
-                        I = I + GUIDs(clsTables.eTables.Geometrie).QuerysForDataTable.Count
-                        I = I + GUIDs(clsTables.eTables.TimeLine).QuerysForDataTable.Count
-                        I = I + GUIDs(clsTables.eTables.GeometrieJournal).QuerysForDataTable.Count
+                        I = GUIDs(clsTables.eTables.tblDaten).QuerysForDataTable.Count
+                        I = I + GUIDs(clsTables.eTables.tblGeometrie).QuerysForDataTable.Count
+                        I = I + GUIDs(clsTables.eTables.tblGeometrieTimeLine).QuerysForDataTable.Count
+                        I = I + GUIDs(clsTables.eTables.tblGeometrieJournal).QuerysForDataTable.Count
                         SetProgressValues(I, 0)
 
-                        For Each s In GUIDs(clsTables.eTables.Daten).QuerysForDataTable
+                        For Each s In GUIDs(clsTables.eTables.tblDaten).QuerysForDataTable
                             ods = GetGUIDDataset("tblFilesMapping", "GUID_File", "GUID_Parent IN (" & s & ")", "GUID_Parent IN (" & s & ")", "GUID_Parent IN (" & s & ")")
                             If Not AddGUIDsToGUIDCollection(oTable, ods, "GUID_File", False) Then Return False
                             PerformProgressStep()
@@ -508,7 +508,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                                 Return False
                             End If
                         Next
-                        For Each s In GUIDs(clsTables.eTables.Geometrie).QuerysForDataTable
+                        For Each s In GUIDs(clsTables.eTables.tblGeometrie).QuerysForDataTable
                             ods = GetGUIDDataset("tblFilesMapping", "GUID_File", "GUID_Parent IN (" & s & ")", "GUID_Parent IN (" & s & ")", "GUID_Parent IN (" & s & ")")
                             If Not AddGUIDsToGUIDCollection(oTable, ods, "GUID_File", False) Then Return False
                             PerformProgressStep()
@@ -522,7 +522,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                             ' collections the TimeLine and GeometrieJournal loops further down
                             ' read. Those loops must therefore stay after this Geometrie loop.
                             ods = GetGUIDDataset("tblGeometrieTimeLine", "GUID_GeometrieTimeLine", "GUID_Ort IN (" & s & ")", "GUID_Ort IN (" & s & ")", "GUID_Ort IN (" & s & ")")
-                            If Not AddGUIDsToGUIDCollection(clsTables.eTables.TimeLine, ods, "GUID_GeometrieTimeLine", False) Then Return False
+                            If Not AddGUIDsToGUIDCollection(clsTables.eTables.tblGeometrieTimeLine, ods, "GUID_GeometrieTimeLine", False) Then Return False
                             PerformProgressStep()
                             If WorkState = clsEnums.eImportState.CancelQuestioned Then
                                 WorkState = clsEnums.eImportState.NoImport
@@ -530,7 +530,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                                 Return False
                             End If
                             ods = GetGUIDDataset("tblGeometrieJournal", "GUID_GeometrieJournal", "GUID_Ort IN (" & s & ")", "GUID_Ort IN (" & s & ")", "GUID_Ort IN (" & s & ")")
-                            If Not AddGUIDsToGUIDCollection(clsTables.eTables.GeometrieJournal, ods, "GUID_GeometrieJournal", False) Then Return False
+                            If Not AddGUIDsToGUIDCollection(clsTables.eTables.tblGeometrieJournal, ods, "GUID_GeometrieJournal", False) Then Return False
                             PerformProgressStep()
                             If WorkState = clsEnums.eImportState.CancelQuestioned Then
                                 WorkState = clsEnums.eImportState.NoImport
@@ -538,7 +538,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                                 Return False
                             End If
                         Next
-                        For Each s In GUIDs(clsTables.eTables.TimeLine).QuerysForDataTable
+                        For Each s In GUIDs(clsTables.eTables.tblGeometrieTimeLine).QuerysForDataTable
                             ods = GetGUIDDataset("tblFilesMapping", "GUID_File", "GUID_Parent IN (" & s & ")", "GUID_Parent IN (" & s & ")", "GUID_Parent IN (" & s & ")")
                             If Not AddGUIDsToGUIDCollection(oTable, ods, "GUID_File", False) Then Return False
                             PerformProgressStep()
@@ -548,7 +548,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                                 Return False
                             End If
                         Next
-                        For Each s In GUIDs(clsTables.eTables.GeometrieJournal).QuerysForDataTable
+                        For Each s In GUIDs(clsTables.eTables.tblGeometrieJournal).QuerysForDataTable
                             ods = GetGUIDDataset("tblFilesMapping", "GUID_File", "GUID_Parent IN (" & s & ")", "GUID_Parent IN (" & s & ")", "GUID_Parent IN (" & s & ")")
                             If Not AddGUIDsToGUIDCollection(oTable, ods, "GUID_File", False) Then Return False
                             PerformProgressStep()
@@ -563,9 +563,9 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                         ' The count starts at 1 to reserve a step for the joined tblDaten query.
                         ' That step is counted at once, before the query runs.
                         I = 1
-                        I = I + GUIDs(clsTables.eTables.Geometrie).QuerysForDataTable.Count
-                        I = I + GUIDs(clsTables.eTables.TimeLine).QuerysForDataTable.Count
-                        I = I + GUIDs(clsTables.eTables.GeometrieJournal).QuerysForDataTable.Count
+                        I = I + GUIDs(clsTables.eTables.tblGeometrie).QuerysForDataTable.Count
+                        I = I + GUIDs(clsTables.eTables.tblGeometrieTimeLine).QuerysForDataTable.Count
+                        I = I + GUIDs(clsTables.eTables.tblGeometrieJournal).QuerysForDataTable.Count
                         SetProgressValues(I, 0)
                         PerformProgressStep()
 
@@ -582,7 +582,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
 
                         ' Unlike the Dataset branch, these lookups pass True as the last argument
                         ' to AddGUIDsToGUIDCollection.
-                        For Each s In GUIDs(clsTables.eTables.Geometrie).Querys
+                        For Each s In GUIDs(clsTables.eTables.tblGeometrie).Querys
                             ods = GetGUIDDataset("tblFilesMapping", "GUID_File", "GUID_Parent IN (" & s & ")", "GUID_Parent IN (" & s & ")", "GUID_Parent IN (" & s & ")")
                             If Not AddGUIDsToGUIDCollection(oTable, ods, "GUID_File", True) Then Return False
                             PerformProgressStep()
@@ -592,7 +592,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                                 Return False
                             End If
                             ods = GetGUIDDataset("tblGeometrieTimeLine", "GUID_GeometrieTimeLine", "GUID_Ort IN (" & s & ")", "GUID_Ort IN (" & s & ")", "GUID_Ort IN (" & s & ")")
-                            If Not AddGUIDsToGUIDCollection(clsTables.eTables.TimeLine, ods, "GUID_GeometrieTimeLine", True) Then Return False
+                            If Not AddGUIDsToGUIDCollection(clsTables.eTables.tblGeometrieTimeLine, ods, "GUID_GeometrieTimeLine", True) Then Return False
                             PerformProgressStep()
                             If WorkState = clsEnums.eImportState.CancelQuestioned Then
                                 WorkState = clsEnums.eImportState.NoImport
@@ -600,7 +600,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                                 Return False
                             End If
                             ods = GetGUIDDataset("tblGeometrieJournal", "GUID_GeometrieJournal", "GUID_Ort IN (" & s & ")", "GUID_Ort IN (" & s & ")", "GUID_Ort IN (" & s & ")")
-                            If Not AddGUIDsToGUIDCollection(clsTables.eTables.GeometrieJournal, ods, "GUID_GeometrieJournal", True) Then Return False
+                            If Not AddGUIDsToGUIDCollection(clsTables.eTables.tblGeometrieJournal, ods, "GUID_GeometrieJournal", True) Then Return False
                             PerformProgressStep()
                             If WorkState = clsEnums.eImportState.CancelQuestioned Then
                                 WorkState = clsEnums.eImportState.NoImport
@@ -608,7 +608,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                                 Return False
                             End If
                         Next
-                        For Each s In GUIDs(clsTables.eTables.TimeLine).Querys
+                        For Each s In GUIDs(clsTables.eTables.tblGeometrieTimeLine).Querys
                             ods = GetGUIDDataset("tblFilesMapping", "GUID_File", "GUID_Parent IN (" & s & ")", "GUID_Parent IN (" & s & ")", "GUID_Parent IN (" & s & ")")
                             If Not AddGUIDsToGUIDCollection(oTable, ods, "GUID_File", True) Then Return False
                             PerformProgressStep()
@@ -618,7 +618,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                                 Return False
                             End If
                         Next
-                        For Each s In GUIDs(clsTables.eTables.GeometrieJournal).Querys
+                        For Each s In GUIDs(clsTables.eTables.tblGeometrieJournal).Querys
                             ods = GetGUIDDataset("tblFilesMapping", "GUID_File", "GUID_Parent IN (" & s & ")", "GUID_Parent IN (" & s & ")", "GUID_Parent IN (" & s & ")")
                             If Not AddGUIDsToGUIDCollection(oTable, ods, "GUID_File", True) Then Return False
                             PerformProgressStep()
@@ -631,17 +631,17 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
 
                 End Select
 
-            Case clsTables.eTables.Literatur
+            Case clsTables.eTables.tblLiteratur
                 ' With UsedLiteratur, literature is derived from the collected Daten keys and the
                 ' filter. Otherwise every row of tblLiteratur is taken.
                 If Properties.UsedLiteratur Then
                     ' The progress maximum counts only the Daten batches of the Dataset branch.
                     ' The species lookup further down adds no step.
-                    I = GUIDs(clsTables.eTables.Daten).QuerysForDataTable.Count
+                    I = GUIDs(clsTables.eTables.tblDaten).QuerysForDataTable.Count
                     SetProgressValues(I, 0)
                     Select Case ImportType
                         Case eImportType.Dataset
-                            For Each s In GUIDs(clsTables.eTables.Daten).QuerysForDataTable
+                            For Each s In GUIDs(clsTables.eTables.tblDaten).QuerysForDataTable
                                 ods = GetGUIDDataset("tblLiteraturMapping", "GUID_Literatur", "GUID_Daten IN (" & s & ")", "GUID_Daten IN (" & s & ")", "GUID_Daten IN (" & s & ")")
                                 If Not AddGUIDsToGUIDCollection(oTable, ods, "GUID_Literatur", False) Then Return False
                                 PerformProgressStep()
@@ -694,19 +694,19 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
 
             ' Rings, ring series, deleted-record entries and trash are never filtered. Every row
             ' of their tables is taken.
-            Case clsTables.eTables.Ringe
+            Case clsTables.eTables.tblRinge
                 ods = GetGUIDDataset("tblRinge", "GUID_Ring", "", "", "")
                 If Not AddGUIDsToGUIDCollection(oTable, ods, "GUID_Ring", True) Then Return False
 
-            Case clsTables.eTables.Ringserien
+            Case clsTables.eTables.tblRingserien
                 ods = GetGUIDDataset("tblRingserien", "GUID_Ringserie", "", "", "")
                 If Not AddGUIDsToGUIDCollection(oTable, ods, "GUID_Ringserie", True) Then Return False
 
-            Case clsTables.eTables.Deletedrecords
+            Case clsTables.eTables.tblDeletedRecords
                 ods = GetGUIDDataset("tblDeletedRecords", "GUID_DR", "", "", "")
                 If Not AddGUIDsToGUIDCollection(oTable, ods, "GUID_DR", True) Then Return False
 
-            Case clsTables.eTables.Trash
+            Case clsTables.eTables.tblTrash
                 ' The trash table is keyed by GUID_Daten, the same column name as tblDaten.
                 ods = GetGUIDDataset("tblTrash", "GUID_Daten", "", "", "")
                 If Not AddGUIDsToGUIDCollection(oTable, ods, "GUID_Daten", True) Then Return False

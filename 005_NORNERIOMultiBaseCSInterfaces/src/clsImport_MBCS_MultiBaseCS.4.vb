@@ -109,19 +109,19 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                 oBirdBaseFunctions = New clsBirdBaseFunctions(Application)
 
                 '___ Praefixe ermitteln
-                sPraefix_BSGA = oBirdBaseFunctions.GetPraefix(True, eFundTyp.BirdBase_Beringung_Sichtmarkierung_Gans_Alter, Application.Database.OLEDBConnection, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction)
-                sPraefix_BSKO = oBirdBaseFunctions.GetPraefix(False, eFundTyp.BirdBase_Beringung_Sichtmarkierung_Gans_Alter, Application.Database.OLEDBConnection, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction)
-                sPraefix_EFGO = oBirdBaseFunctions.GetPraefix(True, eFundTyp.BirdBase_Beringung_Sichtmarkierung_Gans_Erstfang, Application.Database.OLEDBConnection, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction)
-                sPraefix_EFKO = oBirdBaseFunctions.GetPraefix(False, eFundTyp.BirdBase_Beringung_Sichtmarkierung_Gans_Erstfang, Application.Database.OLEDBConnection, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction)
+                sPraefix_BSGA = oBirdBaseFunctions.GetPraefix(True, eFundTyp.Beringung, Application.Database.OLEDBConnection, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction)
+                sPraefix_BSKO = oBirdBaseFunctions.GetPraefix(False, eFundTyp.Beringung, Application.Database.OLEDBConnection, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction)
+                sPraefix_EFGO = oBirdBaseFunctions.GetPraefix(True, eFundTyp.Wiederfund, Application.Database.OLEDBConnection, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction)
+                sPraefix_EFKO = oBirdBaseFunctions.GetPraefix(False, eFundTyp.Wiederfund, Application.Database.OLEDBConnection, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction)
 
                 '___ Nächste Aktenzeichen ermitteln
-                iID_BSGA = oBirdBaseFunctions.GetNextID_Vorgang(True, eFundTyp.BirdBase_Beringung_Sichtmarkierung_Gans_Alter, Application.Database.OLEDBConnection, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, False)
+                iID_BSGA = oBirdBaseFunctions.GetNextID_Vorgang(True, eFundTyp.Beringung, Application.Database.OLEDBConnection, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, False)
                 ' All four counters are read once before the loop and then only advanced
                 ' locally, so numbers given out in this run are consecutive without further
                 ' reads.
-                iID_BSKO = oBirdBaseFunctions.GetNextID_Vorgang(True, eFundTyp.BirdBase_Beringung_Sichtmarkierung_Gans_Alter, Application.Database.OLEDBConnection, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, False)
-                iID_EFGO = oBirdBaseFunctions.GetNextID_Vorgang(True, eFundTyp.BirdBase_Beringung_Sichtmarkierung_Gans_Erstfang, Application.Database.OLEDBConnection, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, False)
-                iID_EFKO = oBirdBaseFunctions.GetNextID_Vorgang(True, eFundTyp.BirdBase_Beringung_Sichtmarkierung_Gans_Erstfang, Application.Database.OLEDBConnection, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, False)
+                iID_BSKO = oBirdBaseFunctions.GetNextID_Vorgang(True, eFundTyp.Beringung, Application.Database.OLEDBConnection, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, False)
+                iID_EFGO = oBirdBaseFunctions.GetNextID_Vorgang(True, eFundTyp.Wiederfund, Application.Database.OLEDBConnection, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, False)
+                iID_EFKO = oBirdBaseFunctions.GetNextID_Vorgang(True, eFundTyp.Wiederfund, Application.Database.OLEDBConnection, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, False)
 
                 '___ Nun alle GUIDs, die noch keine Aktenzeichen haben, durchgehen und gleich setzen
                 For Each oRowDaten As DataRow In oDataSet.Tables(0).Rows
@@ -152,7 +152,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                             ' and counter 17 give ID_Vorgang 17 and Aktenzeichen "P17/"
                             ' followed by the current year, and the next record of the same
                             ' group gets 18.
-                            Case eFundTyp.BirdBase_Beringung_Sichtmarkierung_Gans_Alter, eFundTyp.BirdBase_Beringung_Sichtmarkierung_Gans_Juvenil
+                            Case eFundTyp.Beringung, eFundTyp.Beringung
                                 '___ Status ist Alter: Aktenzeichen schreiben
                                 Application.Database.Execute("UPDATE tblDatenZusatz SET ID_Vorgang=" & iID_BSGA & ", Aktenzeichen='" & sPraefix_BSGA & iID_BSGA.ToString & "/" & Now.Year & "' WHERE GUID_Daten=" & FormatGUID(sGUID_Daten, Application.Database.DBMS, ",", True))
                                 iID_BSGA += 1
@@ -166,7 +166,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                     Else
                         '___ Beringung
                         Select Case iID_FundTyp
-                            Case eFundTyp.BirdBase_Beringung_Sichtmarkierung_Gans_Alter, eFundTyp.BirdBase_Beringung_Sichtmarkierung_Gans_Juvenil
+                            Case eFundTyp.Beringung, eFundTyp.Beringung
                                 '___ Status ist Alter: Aktenzeichen schreiben
                                 Application.Database.Execute("UPDATE tblDatenZusatz SET ID_Vorgang=" & iID_BSKO & ", Aktenzeichen='" & sPraefix_BSKO & iID_BSKO.ToString & "/" & Now.Year & "' WHERE GUID_Daten=" & FormatGUID(sGUID_Daten, Application.Database.DBMS, ",", True))
                                 iID_BSKO += 1

@@ -37,8 +37,8 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
 
         ' Polygons are never updated by this method.
         Select Case oTable
-            Case clsTables.eTables.tblPolygone
-                Return True
+            ' set aside: eTables declares no tblPolygone (table of another product): Case clsTables.eTables.tblPolygone
+                ' Return True
             Case Else
         End Select
 
@@ -62,21 +62,21 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
 
                     Return True
                 End If
-            Case clsTables.eTables.tblSammlungen
+            Case clsTables.eTables.tblSammlung
                 If Not Properties.ChangedSammlung Then
                     Counter_Skipped_Update_Add(oTable, oGUIDsChanged.Count)
                     AddInfo_Skipped_Update(oTable, oGUIDsChanged)
 
                     Return True
                 End If
-            Case clsTables.eTables.tblRegionalRL
+            Case clsTables.eTables.tblRegionen
                 If Not Properties.ChangedRegionen Then
                     Counter_Skipped_Update_Add(oTable, oGUIDsChanged.Count)
                     AddInfo_Skipped_Update(oTable, oGUIDsChanged)
 
                     Return True
                 End If
-            Case clsTables.eTables.tblAufnahmen
+            Case clsTables.eTables.tblAufnahme
                 If Not Properties.ChangedAufnahmen Then
                     Counter_Skipped_Update_Add(oTable, oGUIDsChanged.Count)
                     AddInfo_Skipped_Update(oTable, oGUIDsChanged)
@@ -97,14 +97,14 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
 
                     Return True
                 End If
-            Case clsTables.eTables.tblBeobachtungen
+            Case clsTables.eTables.tblDaten
                 If Not Properties.ChangedBeobachtungen Then
                     Counter_Skipped_Update_Add(oTable, oGUIDsChanged.Count)
                     AddInfo_Skipped_Update(oTable, oGUIDsChanged)
 
                     Return True
                 End If
-            Case clsTables.eTables.tblOrte
+            Case clsTables.eTables.tblGeometrie
                 If Not Properties.ChangedOrte Then
                     Counter_Skipped_Update_Add(oTable, oGUIDsChanged.Count)
                     AddInfo_Skipped_Update(oTable, oGUIDsChanged)
@@ -125,7 +125,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
 
                     Return True
                 End If
-            Case clsTables.eTables.tblArtenFlora
+            Case clsTables.eTables.tblFFHLRTBewertung
                 If Not Properties.ChangedFFHBewertung Then
                     Counter_Skipped_Update_Add(oTable, oGUIDsChanged.Count)
                     AddInfo_Skipped_Update(oTable, oGUIDsChanged)
@@ -156,7 +156,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
         strFields = Me(oTable).FieldsSQL("", False, False, Application.Database.DBMS, Nothing)
 
         Select Case oTable
-            Case clsTables.eTables.tblBeobachtungen
+            Case clsTables.eTables.tblDaten
                 ' Observation batches get half the usual limit. VB "/" yields a Double that is
                 ' rounded back to Integer, so a limit of 8000 gives 4000 here. The limit is
                 ' measured in characters of the IN list, not in a number of GUIDs.
@@ -204,7 +204,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                 ' At the source, observations live in tblDaten under GUID_Daten. Online
                 ' queries are also limited to the configured storage ID.
                 Select Case oTable
-                    Case clsTables.eTables.tblBeobachtungen
+                    Case clsTables.eTables.tblDaten
                         Select Case ImportType
                             Case eImportType.Online
                                 strMessage = "SELECT " & strOnlineFields & " FROM tblDaten " &

@@ -60,13 +60,13 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
 
 			If Properties.NoChangedGUIDHerkunft = True Then
 				' GLOBALID wurde beim Ersetz gelöscht, kann also im Namen nicht überprüft werden
-				If oTable = eTables.tblFFHLRTBewertungen Then ls_ExcludeFields.Add("GUID_Herkunft".ToLower)
+				If oTable = eTables.tblFFHLRTBewertung Then ls_ExcludeFields.Add("GUID_Herkunft".ToLower)
 			End If
 
 			If DeleteAdditionalRows Then
 				Select Case oTable
 
-					Case eTables.tblOrte
+					Case eTables.tblGeometrie
 
 						For Each drTarget As DataRow In oDataset_Target.Tables(0).Rows
 							s_GUID = FormatGUID(NZ(drTarget("GUID_Ort"), "").ToString(), Application.Database.OLEDBConnection, ",", True)
@@ -110,73 +110,73 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
 							lst_DeleteKeys.Add(del_Array)
 						Next
 
-					Case eTables.tblAP_Methoden_Referenzen
+					' set aside: eTables declares no tblAP_Methoden_Referenzen (table of another product): Case eTables.tblAP_Methoden_Referenzen
 
-					Case eTables.tblAnsprache_Sub_Daten,
-							 eTables.tblAnsprache_TWW_Daten,
-							 eTables.tblChemie_Daten,
-							 eTables.tblTWW_Daten,
-							 eTables.tblEFoto_Daten,
-							 eTables.tblKartierung_Daten,
-							 eTables.tblHabitate_Daten,
-							 eTables.tblKV_Daten,
-							 eTables.tblPhotoInfo_Daten,
-							 eTables.tblWasser_Daten,
-							 eTables.tblVektoren,
-							 eTables.tblVegetationsaufnahme_Daten,
-							 eTables.tblBiotopKartierung_Daten,
-							 eTables.tblFloraKartierung_Daten,
-							 eTables.tblFaunaKartierung_Daten,
-							 eTables.tblStrukturen_Daten,
-							 eTables.tblTaxonomie_Daten,
-							 eTables.tblImportLookup
+					' set aside: eTables declares none of these tables (tables of another product): Case eTables.tblAnsprache_Sub_Daten,
+							 ' eTables.tblAnsprache_TWW_Daten,
+							 ' eTables.tblChemie_Daten,
+							 ' eTables.tblTWW_Daten,
+							 ' eTables.tblEFoto_Daten,
+							 ' eTables.tblKartierung_Daten,
+							 ' eTables.tblHabitate_Daten,
+							 ' eTables.tblKV_Daten,
+							 ' eTables.tblPhotoInfo_Daten,
+							 ' eTables.tblWasser_Daten,
+							 ' eTables.tblVektoren,
+							 ' eTables.tblVegetationsaufnahme_Daten,
+							 ' eTables.tblBiotopKartierung_Daten,
+							 ' eTables.tblFloraKartierung_Daten,
+							 ' eTables.tblFaunaKartierung_Daten,
+							 ' eTables.tblStrukturen_Daten,
+							 ' eTables.tblTaxonomie_Daten,
+							 ' eTables.tblImportLookup
 
 
-						For Each drTarget As DataRow In oDataset_Target.Tables(0).Rows
-							Dim fieldtype As String
-							fieldtype = Me(oTable).KeyFieldDataType.Name.Trim.ToLower
+						' For Each drTarget As DataRow In oDataset_Target.Tables(0).Rows
+							' Dim fieldtype As String
+							' fieldtype = Me(oTable).KeyFieldDataType.Name.Trim.ToLower
 
-							If fieldtype = "GUID".ToLower Then
-								s_GUID = FormatGUID(NZ(drTarget(Me(oTable).GUIDFieldName), "").ToString(), Application.Database.OLEDBConnection, ",", True)
-								If s_GUID.Trim = "" Then Continue For
+							' If fieldtype = "GUID".ToLower Then
+								' s_GUID = FormatGUID(NZ(drTarget(Me(oTable).GUIDFieldName), "").ToString(), Application.Database.OLEDBConnection, ",", True)
+								' If s_GUID.Trim = "" Then Continue For
 
-							ElseIf fieldtype = "Int".ToLower OrElse
-										 fieldtype = "Int32".ToLower OrElse
-										 fieldtype = "Int64".ToLower OrElse
-										 fieldtype = "Byte".Trim.ToLower Then
-								s_GUID = NZ(drTarget(Me(oTable).KeyFieldName), "").ToString()
-								If s_GUID.Trim = "" Then Continue For
+							' ElseIf fieldtype = "Int".ToLower OrElse
+										 ' fieldtype = "Int32".ToLower OrElse
+										 ' fieldtype = "Int64".ToLower OrElse
+										 ' fieldtype = "Byte".Trim.ToLower Then
+								' s_GUID = NZ(drTarget(Me(oTable).KeyFieldName), "").ToString()
+								' If s_GUID.Trim = "" Then Continue For
 
-							End If
+							' End If
 
-							If lst_DeleteKeys_Compare.Contains(s_GUID) = False Then _
-								lst_DeleteKeys_Compare.Add(s_GUID)
-						Next
+							' If lst_DeleteKeys_Compare.Contains(s_GUID) = False Then _
+								' lst_DeleteKeys_Compare.Add(s_GUID)
+						' Next
 
-						For Each drSource As DataRow In oDataset_Source.Tables(0).Rows
-							Dim fieldtype As String
-							fieldtype = Me(oTable).KeyFieldDataType.Name.Trim.ToLower
+						' For Each drSource As DataRow In oDataset_Source.Tables(0).Rows
+							' Dim fieldtype As String
+							' fieldtype = Me(oTable).KeyFieldDataType.Name.Trim.ToLower
 
-							If fieldtype = "GUID".ToLower Then
-								s_GUID = FormatGUID(NZ(drSource(Me(oTable).GUIDFieldName), "").ToString(), Application.Database.OLEDBConnection, ",", True)
-								If s_GUID.Trim = "" Then Continue For
+							' If fieldtype = "GUID".ToLower Then
+								' s_GUID = FormatGUID(NZ(drSource(Me(oTable).GUIDFieldName), "").ToString(), Application.Database.OLEDBConnection, ",", True)
+								' If s_GUID.Trim = "" Then Continue For
 
-							ElseIf fieldtype = "Int".ToLower OrElse
-										 fieldtype = "Int32".ToLower OrElse
-										 fieldtype = "Int64".ToLower OrElse
-										 fieldtype = "Byte".Trim.ToLower Then
-								s_GUID = NZ(drSource(Me(oTable).KeyFieldName), "").ToString()
-								If s_GUID.Trim = "" Then Continue For
+							' ElseIf fieldtype = "Int".ToLower OrElse
+										 ' fieldtype = "Int32".ToLower OrElse
+										 ' fieldtype = "Int64".ToLower OrElse
+										 ' fieldtype = "Byte".Trim.ToLower Then
+								' s_GUID = NZ(drSource(Me(oTable).KeyFieldName), "").ToString()
+								' If s_GUID.Trim = "" Then Continue For
 
-							End If
+							' End If
 
-							If lst_DeleteKeys_Compare.Contains(s_GUID) = True Then _
-								lst_DeleteKeys_Compare.Remove(s_GUID)
-						Next
+							' If lst_DeleteKeys_Compare.Contains(s_GUID) = True Then _
+								' lst_DeleteKeys_Compare.Remove(s_GUID)
+						' Next
 
-						For Each del_GUID In lst_DeleteKeys_Compare
-							lst_DeleteKeys.Add(del_GUID)
-						Next
+						' For Each del_GUID In lst_DeleteKeys_Compare
+							' lst_DeleteKeys.Add(del_GUID)
+						' Next
 
 				End Select
 			End If
@@ -185,7 +185,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
 
 
 			Select Case oTable
-				Case eTables.tblOrte
+				Case eTables.tblGeometrie
 					' Hierbei werden Datasets nachbereitet oder mit Modifikationen versehen
 					' ,oder aus den Daten abgefragt
 
@@ -258,26 +258,26 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
 						lb_SkipInsert = False
 
 						Select Case oTable
-							Case eTables.tblAP_Methoden_Referenzen
-								s_GUID = NZ(drSource("GUID_Literatur"), "").ToString()
-								If s_GUID.Trim = "" Then Continue For
+							' set aside: eTables declares no tblAP_Methoden_Referenzen (table of another product): Case eTables.tblAP_Methoden_Referenzen
+								' s_GUID = NZ(drSource("GUID_Literatur"), "").ToString()
+								' If s_GUID.Trim = "" Then Continue For
 
-								Dim sGUIDMatch As String = FormatGUID_Std(s_GUID)
-								sGUIDMatch = "'" & FormatGUID_DataTable(sGUIDMatch, Application.Database.DBMS) & "'"
+								' Dim sGUIDMatch As String = FormatGUID_Std(s_GUID)
+								' sGUIDMatch = "'" & FormatGUID_DataTable(sGUIDMatch, Application.Database.DBMS) & "'"
 
-								If GUID_Empty(NZ(drSource("GUID_Daten"), "")) Then
-									Dim nIDArt As String = NZ(drSource("ID_Art"), 0).ToString
-									Dim lRows() As DataRow = oDataset_Target.Tables(0).Select("GUID_Literatur=" & sGUIDMatch & " AND ID_Art=" & nIDArt)
-									If lRows.Length = 0 Then Continue For
-									rowTarget = lRows(0)
-								Else
-									Dim sGuidDaten As String = NZ(drSource("GUID_Daten"), "").ToString()
-									sGuidDaten = FormatGUID_Std(sGuidDaten)
-									sGuidDaten = "'" & FormatGUID_DataTable(sGuidDaten, Application.Database.DBMS) & "'"
-									Dim lRows() As DataRow = oDataset_Target.Tables(0).Select("GUID_Literatur=" & sGUIDMatch & " AND GUID_Daten=" & sGuidDaten)
-									If lRows.Length = 0 Then Continue For
-									rowTarget = lRows(0)
-								End If
+								' If GUID_Empty(NZ(drSource("GUID_Daten"), "")) Then
+									' Dim nIDArt As String = NZ(drSource("ID_Art"), 0).ToString
+									' Dim lRows() As DataRow = oDataset_Target.Tables(0).Select("GUID_Literatur=" & sGUIDMatch & " AND ID_Art=" & nIDArt)
+									' If lRows.Length = 0 Then Continue For
+									' rowTarget = lRows(0)
+								' Else
+									' Dim sGuidDaten As String = NZ(drSource("GUID_Daten"), "").ToString()
+									' sGuidDaten = FormatGUID_Std(sGuidDaten)
+									' sGuidDaten = "'" & FormatGUID_DataTable(sGuidDaten, Application.Database.DBMS) & "'"
+									' Dim lRows() As DataRow = oDataset_Target.Tables(0).Select("GUID_Literatur=" & sGUIDMatch & " AND GUID_Daten=" & sGuidDaten)
+									' If lRows.Length = 0 Then Continue For
+									' rowTarget = lRows(0)
+								' End If
 
 							Case Else
 								Dim fieldtype As String
@@ -314,16 +314,16 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
 							lb_Changed = False
 
 							Select Case oTable
-								Case eTables.tblAnsprache_Daten,
-											 eTables.tblFFHLRTBewertungen,
-											 eTables.tblKartierung_Daten,
-											 eTables.tblBeobachtungen_Daten,
-											 eTables.tblFauna_Daten,
-											 eTables.tblGefaehrdung_Daten,
-											 eTables.tblMassnahmen_Daten,
-											 eTables.tblNutzung_Daten,
-											 eTables.tblBeeintraechtigung_Daten,
-											 eTables.tblBoden_Daten
+								Case eTables.tblFFHLRTBewertung ' set aside: eTables declares none of the other tables (tables of another product): Case eTables.tblAnsprache_Daten,
+											 ' eTables.tblFFHLRTBewertung,
+											 ' eTables.tblKartierung_Daten,
+											 ' eTables.tblBeobachtungen_Daten,
+											 ' eTables.tblFauna_Daten,
+											 ' eTables.tblGefaehrdung_Daten,
+											 ' eTables.tblMassnahmen_Daten,
+											 ' eTables.tblNutzung_Daten,
+											 ' eTables.tblBeeintraechtigung_Daten,
+											 ' eTables.tblBoden_Daten
 
 									If del_Table Is Nothing Then del_Table = New clsTable(oTable)
 
@@ -361,23 +361,23 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
 
 						If Not rowTarget Is Nothing Then
 							Select Case oTable
-								Case eTables.tblEFoto_Daten,
-											eTables.tblChemie_Daten,
-											eTables.tblKartierung_Daten,
-											eTables.tblPhotoInfo_Daten,
-											eTables.tblVektoren,
-											eTables.tblVegetationsaufnahme_Daten,
-											eTables.tblBiotopKartierung_Daten,
-											eTables.tblFloraKartierung_Daten,
-											eTables.tblKV_Daten,
-											eTables.tblWasser_Daten,
-											eTables.tblTWW_Daten,
-											eTables.tblImportLookup
+								' set aside: eTables declares none of these tables (tables of another product): Case eTables.tblEFoto_Daten,
+											' eTables.tblChemie_Daten,
+											' eTables.tblKartierung_Daten,
+											' eTables.tblPhotoInfo_Daten,
+											' eTables.tblVektoren,
+											' eTables.tblVegetationsaufnahme_Daten,
+											' eTables.tblBiotopKartierung_Daten,
+											' eTables.tblFloraKartierung_Daten,
+											' eTables.tblKV_Daten,
+											' eTables.tblWasser_Daten,
+											' eTables.tblTWW_Daten,
+											' eTables.tblImportLookup
 
-									' nichts machen
+									' ' nichts machen
 
-								Case eTables.tblFFHLRTBewertungen,
-										 eTables.tblAnsprache_Daten
+								Case eTables.tblFFHLRTBewertung ' set aside: eTables declares no tblAnsprache_Daten (table of another product): ,
+										 ' eTables.tblAnsprache_Daten
 									If GUID_Equal(NZ(drSource("GUID_Beobachter"), "").ToString(), "{B9EE646A-4AC4-496F-A132-85005102F8EC}") Then
 										drSource("GUID_Beobachter") = rowTarget("GUID_Beobachter")
 									End If
@@ -401,7 +401,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
 
 									End If
 
-								Case eTables.tblOrte
+								Case eTables.tblGeometrie
 
 
 								Case Else
@@ -440,8 +440,8 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
 
 								Else
 									Select Case oTable
-										Case eTables.tblAP_Methoden_Referenzen
-											If Not UpdateDataRow(oTable, drSource, "ID_Mapping=" & NZ(rowTarget("ID_Mapping"), 0)) Then Return False
+										' set aside: eTables declares no tblAP_Methoden_Referenzen (table of another product): Case eTables.tblAP_Methoden_Referenzen
+											' If Not UpdateDataRow(oTable, drSource, "ID_Mapping=" & NZ(rowTarget("ID_Mapping"), 0)) Then Return False
 
 										Case Else
 											If Not UpdateDataRow(oTable, drSource, "") Then Return False
@@ -461,8 +461,8 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
 									If Not lst_ChangedDataRowItems Is Nothing Then
 										' Für die Anzeige keine Geschwindigkeitsprobleme bekommen
 										Select Case oTable
-											Case eTables.tblVektoren,
-														eTables.tblZuordnungHabitateFFH
+											' set aside: eTables declares none of these tables (tables of another product): Case eTables.tblVektoren,
+														' eTables.tblZuordnungHabitateFFH
 
 											Case Else
 												For Each dataRowChangeItem In lst_ChangedDataRowItems
@@ -505,7 +505,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
 
 				Select Case oTable
 
-					Case eTables.tblOrte
+					Case eTables.tblGeometrie
 						Dim del_Split As String()
 
 						For Each del_GUID_Ort_IDOrtstyp In lst_DeleteKeys

@@ -39,7 +39,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
     ' Each case handles the child tables of one main table in a fixed order. Within a case, a
     ' failed step returns at once and the remaining tables are not processed.
     Select Case oTable
-      Case clsTables.eTables.tblErfassungsorte
+      Case clsTables.eTables.tblGeometrie
         ShowProgressExtraText("Prüfe auf abhängige Daten...")
         '--- Beginn Geometrie Details --- 
         If IsForUpdate = False Then
@@ -320,7 +320,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
         End If
         '--- Ende Fehlerliste ---
 
-      Case clsTables.eTables.tblDaten, clsTables.eTables.tblFundorteAkt
+      Case clsTables.eTables.tblDaten ' set aside: eTables declares no tblFundorteAkt (table of another product): , clsTables.eTables.tblFundorteAkt
 
         ' tblDaten and tblFundorteAkt share this block. Both key their child tables by GUID_Daten,
         ' so the key lists must hold values of that field.
@@ -616,7 +616,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
         End If
         '--- Ende Beobachtung Fehlerliste ---
 
-      Case clsTables.eTables.tblAufnahmen
+      Case clsTables.eTables.tblAufnahme
 
         '--- Beginn Aufnahmen Details --- 
         '####################################################################################################################
@@ -848,7 +848,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
         End If
         '--- Ende tblFilesMapping ---
 
-      Case clsTables.eTables.tblFFH
+      Case clsTables.eTables.tblFFHLRTBewertung
         '--- Beginn FFH FFHBewertung --- 
         If IsForUpdate = False Then
           X = Application.NetObjects.Access.Execute(Application.Database.OLEDBConnection, "DELETE FROM tblFFHLRTBewertungArten WHERE GUID_Bewertung IN (" & oSB_Target.ToString & ")", CommandTimeOut, Application.Database.OLEDBTransaction, True)
@@ -860,11 +860,11 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
           ' CheckDataset runs on every fetched set before the row test. From here on, the rows are
           ' handled under the tblFFHLRTBewertungArten_History entry, while the DELETE and the
           ' local read name tblFFHLRTBewertungArten directly.
-          CheckDataset(clsTables.eTables.tblFFHLRTBewertungArten_History, nDataset)
+          CheckDataset(clsTables.eTables.tblFFHLRTBewertungArten, nDataset)
           If nDataset.Tables.Count > 0 Then
             If nDataset.Tables(0).Rows.Count > 0 Then
-              If InsertDataset(clsTables.eTables.tblFFHLRTBewertungArten_History, nDataset, False) = False Then Return False
-              If nDataset.Tables.Count > 0 Then Counter_Inserted_Add(clsTables.eTables.tblFFHLRTBewertungArten_History, nDataset.Tables(0).Rows.Count - X)
+              If InsertDataset(clsTables.eTables.tblFFHLRTBewertungArten, nDataset, False) = False Then Return False
+              If nDataset.Tables.Count > 0 Then Counter_Inserted_Add(clsTables.eTables.tblFFHLRTBewertungArten, nDataset.Tables(0).Rows.Count - X)
             End If
           End If
         Else
@@ -876,11 +876,11 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
               Case eImportType.Dataset : nDataset = Properties.Dataset.GetDataSet("tblFFHLRTBewertungArten", "GUID_Bewertung IN (" & oSB_Source.ToString & ")", "", Nothing)
               Case eImportType.DataBase : nDataset = Application.NetObjects.Access.GetDataSet(Me.Cnn, "SELECT * FROM tblFFHLRTBewertungArten WHERE GUID_Bewertung IN (" & oSB_Source.ToString & ")", CommandTimeOut, False, Nothing, True, 0)
             End Select
-            CheckDataset(clsTables.eTables.tblFFHLRTBewertungArten_History, nDataset)
+            CheckDataset(clsTables.eTables.tblFFHLRTBewertungArten, nDataset)
             If nDataset.Tables.Count > 0 Then
               If nDataset.Tables(0).Rows.Count > 0 Then
                 nDsKomplett = Application.NetObjects.Access.GetDataSet(Application.Database.OLEDBConnection, "SELECT * FROM tblFFHLRTBewertungArten WHERE GUID_Bewertung IN (" & oSB_Target.ToString & ")", CommandTimeOut, False, Application.Database.OLEDBTransaction, True, 0)
-                If UpdateDataset(clsTables.eTables.tblFFHLRTBewertungArten_History, nDataset, nDsKomplett, True, True) = False Then Return False
+                If UpdateDataset(clsTables.eTables.tblFFHLRTBewertungArten, nDataset, nDsKomplett, True, True) = False Then Return False
               End If
             End If
           End If

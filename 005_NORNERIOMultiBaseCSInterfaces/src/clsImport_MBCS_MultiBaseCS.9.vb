@@ -13,7 +13,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
         Dim sGUID As String = ""
 
         Select Case oTable
-            Case eTables.tblBewertung '142
+            Case eTables.tblFFHLRTBewertungArten '142
                 'Bewertungen, die mit der DatabaseID verknüpft sind, können theoretisch mehrfach (jede Datenbank steuert nur eine Version bei), vorhanden sein, um Daten zu einem Datensatz von
                 'verschiedenen Datenbanken aus dem Netz zusammenzuführen.
                 'Mehrfache Bewertungen dieses Typ entstehen aber auch, wenn von einer lokalen Datenbank für einen Datensatz mehrfach Bewertungen angelegt werden.
@@ -81,7 +81,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
         strMemoFields = Me(oTable).MemoFields_Upper
 
         Select Case oTable
-            Case eTables.tblOrte '46
+            Case eTables.tblGeometrie '46
                 '###########################################################################################################################
                 'Hier muss geprüft werden, ob die Bounding Box innerhalb der MTB liegt!
                 sValue = NZ(oDataRow_Source("xMinBBox"), "").ToString
@@ -125,9 +125,9 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                     End If
                 End If
                 '###########################################################################################################################
-            Case eTables.tblZugvögel, eTables.tblZugvogelBeringung '30, 104
+            Case eTables.tblDaten, eTables.tblTrash '30, 104
                 Select Case CType(NZ(oDataRow_Source("ID_AddIn"), 0), eAddInType)
-                    Case eAddInType.BirdBase_Sea
+                    Case eAddInType.Birdbase
                         Dim Zentrale As String = NZ(oDataRow_Source("Zentrale"), "").ToString().Trim()
                         Dim Ringserie As String = NZ(oDataRow_Source("Ringserie"), "").ToString().Trim()
                         Dim Ringnummer As String = NZ(oDataRow_Source("Ringnummer"), "").ToString().Trim()
@@ -146,9 +146,9 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                             End If
                         End If
                 End Select
-            Case eTables.tblAlias '91
+            Case eTables.tblRingnummerAlias '91
                 Dim ID_AliasTyp As Object = NZ(oDataRow_Source("ID_AliasTyp"), 0)
-                If ID_AliasTyp = eAliasTypeDefault.Ringnummer_Beringung_Nummer OrElse ID_AliasTyp = eAliasTypeDefault.Ringnummer_Beringung_Datum Then
+                If ID_AliasTyp = eAliasTyp.Zusatzring OrElse ID_AliasTyp = eAliasTyp.Umberingung Then
                     Dim Zentrale As String = NZ(oDataRow_Source("Zentrale"), "").ToString().Trim()
                     Dim Ringserie As String = NZ(oDataRow_Source("Ringserie"), "").ToString().Trim()
                     Dim Ringnummer As String = NZ(oDataRow_Source("Ringnummer"), "").ToString().Trim()
@@ -216,7 +216,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
             sValue = "####"
 
             Select Case oTable
-                Case eTables.tblZugvögel '30
+                Case eTables.tblDaten '30
                     'Bei Zugvögel wird die Spalte "ID_Daten" aus der Importtabelle nicht importiert, da das Feld nur für den BirdBase5-Import benötigt wird.
                     If item.ColumnName.Trim.ToLower = "ID_Daten".Trim().ToLower Then Continue For
                 Case eTables.tblBeobachter '22
@@ -224,27 +224,27 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                     If item.ColumnName.Trim.ToLower = "ID_Beobachter".Trim().ToLower Then Continue For
                 Case eTables.tblAtlas '19
                     If item.ColumnName.Trim.ToLower = "ID_Atlas".Trim().ToLower Then Continue For
-                Case eTables.tblSammlungen '94
+                Case eTables.tblSammlung '94
                     If item.ColumnName.Trim.ToLower = "ID_Sammlung".Trim().ToLower Then Continue For
-                Case eTables.tblRegion '85
+                Case eTables.tblRegionen '85
                     If item.ColumnName.Trim.ToLower = "ID_Region".Trim().ToLower Then Continue For
                 Case eTables.tblHerkunft '59
                     If item.ColumnName.Trim.ToLower = "ID_Herkunft".Trim().ToLower Then Continue For
-                Case eTables.tblAufnahmen '20
+                Case eTables.tblAufnahme '20
                     If item.ColumnName.Trim.ToLower = "ID_Aufnahme".Trim().ToLower Then Continue For
                 Case eTables.tblMonitoringDaten '73
                     If item.ColumnName.Trim.ToLower = "ID_MonitoringDaten".Trim().ToLower Then Continue For
-                Case eTables.tblFlächen_Bewertung '40
+                Case eTables.tblFFHBewertung '40
                     If item.ColumnName.Trim.ToLower = "ID_Bewertung".Trim().ToLower Then Continue For
-                Case eTables.tblFlächen_BeweungArt '141
+                Case eTables.tblFFHLRTBewertung '141
                     'Da es sich hier um einen Update-Import handelt, darf nur der PK ignoriert werden!
                     If item.ColumnName.Trim.ToLower = "ID_Bewertung".Trim().ToLower Then Continue For
-                Case eTables.tblOrte '46
+                Case eTables.tblGeometrie '46
                     'Bei einem Update einer Ortstabelle darf der Primärschlüssel nicht aktualisiert werden....
                     If item.ColumnName.Trim.ToLower = "ID_Ort".Trim().ToLower Then Continue For
                 Case eTables.tblLiteratur '66
                     If item.ColumnName.Trim.ToLower = "ID_Literatur".Trim().ToLower Then Continue For
-                Case eTables.tblMapping '67
+                Case eTables.tblLiteraturMapping '67
                     If item.ColumnName.Trim.ToLower = "ID_Mapping".Trim().ToLower Then Continue For
             End Select
 
@@ -273,9 +273,9 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                     'In das Feld "Anzahl" wird immer Anzahl der Tiere eingetragen, die beringt wurden, die Spalte "Flag_Beringung" wird nicht mehr genutzt, hier
                     'steht nur der Default-Wert (0=keine Beringung durchgeführt) drin.
                     Select Case oTable
-                        Case eTables.tblZugvögel '30
+                        Case eTables.tblDaten '30
                             Continue For
-                        Case eTables.tblZugvogelBeringung '104
+                        Case eTables.tblTrash '104
                             Continue For
                     End Select
                 Case "Flag_LastImport".ToLower
@@ -284,7 +284,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                     sValue = "0"
                 Case "WKB".ToLower
                     '###########################################################################################################################
-                    If oTable = eTables.tblOrte Then
+                    If oTable = eTables.tblGeometrie Then
                         sGUID = NZ(oDataRow_Source("GUID_Ort"), "").ToString()
                         If sGUID.Trim = "" Then
                             Continue For

@@ -92,8 +92,8 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
 
         ' Clearing the lock items means StopImport re-enables only what this run registers in
         ' CheckLockStatus.
-        Application.NetObjects.LockItems.Clear_GUID_Items(clsEnums.eLockEntity.Beobachtung)
-        Application.NetObjects.LockItems.Clear_GUID_Items(clsEnums.eLockEntity.Ort)
+        Application.NetObjects.LockItems.Clear_GUID_Items(clsEnums.eLockEntity.Beobachtungen)
+        Application.NetObjects.LockItems.Clear_GUID_Items(clsEnums.eLockEntity.OrteUndGebiete)
         Application.NetObjects.LockItems.Clear_GUID_Items(clsEnums.eLockEntity.Herkunft)
         Application.NetObjects.LockItems.Clear_GUID_Items(clsEnums.eLockEntity.Beobachter)
 
@@ -134,7 +134,7 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
         'Sammlung der noch vorhandenen GUIDs prüfen
         Dim oCollection As New clsGUIDCollection(Application)
 
-        If CollectImportGUIDs(clsTables.eTables.tblBeobachtung_BirdBase) = False Then
+        If CollectImportGUIDs(clsTables.eTables.tblDaten) = False Then
             Return False
         End If
         If CollectImportGUIDs(clsTables.eTables.tblDaten) = False Then
@@ -145,12 +145,12 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
         Dim oGUIDs_Cleaned As clsGUIDCollection
 
         'Werte aufbereiten und prüfen ob bereits vorhanden
-        oGUIDs_Cleaned = Me.get_GUIDs(clsTables.eTables.tblDaten)
+        oGUIDs_Cleaned = Me.GUIDs(clsTables.eTables.tblDaten)
         For i As Integer = 0 To oGUIDs_Cleaned.Count - 1
             oCollection.AddWithoutCheck(oGUIDs_Cleaned(i))
         Next
 
-        oGUIDs_Cleaned = Me.get_GUIDs(clsTables.eTables.tblBeobachtung_BirdBase)
+        oGUIDs_Cleaned = Me.GUIDs(clsTables.eTables.tblDaten)
         For i As Integer = 0 To oGUIDs_Cleaned.Count - 1
             oCollection.Add(oGUIDs_Cleaned(i))
         Next
@@ -354,8 +354,8 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
         EnableLocksAfterImport()
 
         ' Only entities that received items in CheckLockStatus are re-enabled.
-        If Application.NetObjects.LockItems.Items(clsEnums.eLockEntity.Beobachtung).Count > 0 Then Application.NetObjects.LockItems.Items_Enable_Lock(clsEnums.eLockEntity.Beobachtung, False)
-        If Application.NetObjects.LockItems.Items(clsEnums.eLockEntity.Ort).Count > 0 Then Application.NetObjects.LockItems.Items_Enable_Lock(clsEnums.eLockEntity.Ort, False)
+        If Application.NetObjects.LockItems.Items(clsEnums.eLockEntity.Beobachtungen).Count > 0 Then Application.NetObjects.LockItems.Items_Enable_Lock(clsEnums.eLockEntity.Beobachtungen, False)
+        If Application.NetObjects.LockItems.Items(clsEnums.eLockEntity.OrteUndGebiete).Count > 0 Then Application.NetObjects.LockItems.Items_Enable_Lock(clsEnums.eLockEntity.OrteUndGebiete, False)
         If Application.NetObjects.LockItems.Items(clsEnums.eLockEntity.Herkunft).Count > 0 Then Application.NetObjects.LockItems.Items_Enable_Lock(clsEnums.eLockEntity.Herkunft, False)
         If Application.NetObjects.LockItems.Items(clsEnums.eLockEntity.Beobachter).Count > 0 Then Application.NetObjects.LockItems.Items_Enable_Lock(clsEnums.eLockEntity.Beobachter, False)
 
@@ -409,11 +409,11 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
         Dim oGUIDs As New List(Of String)
         Dim oQuerySB As New StringBuilder
         'Holt alle GUIDs von Orten, Beobachtungen, Herkünften, Beobachtern
-        For Each actTable As clsTables.eTables In {clsTables.eTables.tblBeobachtung, clsTables.eTables.tblBeobachtung_BirdBase, clsTables.eTables.tblOrt, clsTables.eTables.tblBeobachter, clsTables.eTables.tblHerkunft}
+        For Each actTable As clsTables.eTables In {clsTables.eTables.tblDaten, clsTables.eTables.tblDaten, clsTables.eTables.tblGeometrie, clsTables.eTables.tblBeobachter, clsTables.eTables.tblHerkunft}
             ' An empty list gives -1, so the loop does not run.
-            Dim MaxCounter As Integer = Me.get_GUIDs_Locked(actTable).Count - 1
+            Dim MaxCounter As Integer = Me.GUIDs_Locked(actTable).Count - 1
             For x As Integer = 0 To MaxCounter
-                Dim guid As String = Me.get_GUIDs_Locked(actTable)(x)
+                Dim guid As String = Me.GUIDs_Locked(actTable)(x)
                 ' Duplicates across the five tables are skipped, so each GUID is updated once.
                 If oGUIDs.Contains(guid) = False Then
                     oGUIDs.Add(guid)
@@ -487,14 +487,14 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
         Dim iImportCount As Integer = 0
         ' Both observation tables count as one entity, Beobachtung, so both are gated by
         ' ChangedBeobachtungen.
-        If Properties.ChangedBeobachtungen Then iImportCount += get_GUIDs_Locked(clsTables.eTables.tblBeobachtung).Count
-        If Properties.ChangedBeobachtungen Then iImportCount += get_GUIDs_Locked(clsTables.eTables.tblBeobachtung_BirdBase).Count
+        If Properties.ChangedBeobachtungen Then iImportCount += GUIDs_Locked(clsTables.eTables.tblDaten).Count
+        If Properties.ChangedBeobachtungen Then iImportCount += GUIDs_Locked(clsTables.eTables.tblDaten).Count
 
-        If Properties.ChangedOrte Then iImportCount += get_GUIDs_Locked(clsTables.eTables.tblOrt).Count
-        If Properties.ChangedBeobachter Then iImportCount += get_GUIDs_Locked(clsTables.eTables.tblBeobachter).Count
-        If Properties.ChangedHerkunft Then iImportCount += get_GUIDs_Locked(clsTables.eTables.tblHerkunft).Count
+        If Properties.ChangedOrte Then iImportCount += GUIDs_Locked(clsTables.eTables.tblGeometrie).Count
+        If Properties.ChangedBeobachter Then iImportCount += GUIDs_Locked(clsTables.eTables.tblBeobachter).Count
+        If Properties.ChangedHerkunft Then iImportCount += GUIDs_Locked(clsTables.eTables.tblHerkunft).Count
 
-        Dim dlg As NORNERIO.MultiBaseCS.UserControls.frmLockedItems = Nothing
+        Dim dlg As NORNERIO.MultiBaseCS.UserControls.DevEx.frmLockedItems = Nothing
         Dim oGUIDS_Success As New List(Of String)
         Dim oItem_GUIDs As clsGUIDCollection
 
@@ -512,26 +512,26 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
 
         Dim strErrText As String = ""
 
-        If Application.User.HasRights(clsEnums.eUserRights.Sperre_Bearbeiten, "", strErrText, "") = True Then
+        If Application.User.HasRights(clsEnums.eUserRights.eEditLockStatus, "", strErrText, "") = True Then
             'User darf Locks bearbeiten --> Alle deaktivieren, die vielleicht nicht für den Import vom User deaktiviert werden
             If Properties.CanEditLockStatus = True Then
 
-                dlg = New UserControls.frmLockedItems
+                dlg = New UserControls.DevEx.frmLockedItems
                 With dlg
                     .Application = Application
-                    If Properties.ChangedBeobachtungen Then .GUIDs_Add(clsEnums.eLockEntity.Beobachtung, get_GUIDs_Locked(clsTables.eTables.tblBeobachtung))
-                    If Properties.ChangedBeobachtungen Then .GUIDs_Add(clsEnums.eLockEntity.Beobachtung, get_GUIDs_Locked(clsTables.eTables.tblBeobachtung_BirdBase))
-                    If Properties.ChangedOrte Then .GUIDs_Add(clsEnums.eLockEntity.Ort, get_GUIDs_Locked(clsTables.eTables.tblOrt))
-                    If Properties.ChangedBeobachter Then .GUIDs_Add(clsEnums.eLockEntity.Beobachter, get_GUIDs_Locked(clsTables.eTables.tblBeobachter))
-                    If Properties.ChangedHerkunft Then .GUIDs_Add(clsEnums.eLockEntity.Herkunft, get_GUIDs_Locked(clsTables.eTables.tblHerkunft))
+                    If Properties.ChangedBeobachtungen Then .GUIDs_Add(clsEnums.eLockEntity.Beobachtungen, GUIDs_Locked(clsTables.eTables.tblDaten))
+                    If Properties.ChangedBeobachtungen Then .GUIDs_Add(clsEnums.eLockEntity.Beobachtungen, GUIDs_Locked(clsTables.eTables.tblDaten))
+                    If Properties.ChangedOrte Then .GUIDs_Add(clsEnums.eLockEntity.OrteUndGebiete, GUIDs_Locked(clsTables.eTables.tblGeometrie))
+                    If Properties.ChangedBeobachter Then .GUIDs_Add(clsEnums.eLockEntity.Beobachter, GUIDs_Locked(clsTables.eTables.tblBeobachter))
+                    If Properties.ChangedHerkunft Then .GUIDs_Add(clsEnums.eLockEntity.Herkunft, GUIDs_Locked(clsTables.eTables.tblHerkunft))
 
                     ' Each later line overwrites ID_Entity, so the last matching entity wins.
                     ' The priority is Herkunft, then Beobachter, then Beobachtung, then Ort.
-                    If get_GUIDs_Locked(clsTables.eTables.tblOrt).Count > 0 And Me.Properties.ChangedOrte Then .ID_Entity = clsEnums.eLockEntity.Ort
-                    If get_GUIDs_Locked(clsTables.eTables.tblBeobachtung).Count > 0 And Me.Properties.ChangedBeobachtungen Then .ID_Entity = clsEnums.eLockEntity.Beobachtung
-                    If get_GUIDs_Locked(clsTables.eTables.tblBeobachtung_BirdBase).Count > 0 And Me.Properties.ChangedBeobachtungen Then .ID_Entity = clsEnums.eLockEntity.Beobachtung
-                    If get_GUIDs_Locked(clsTables.eTables.tblBeobachter).Count > 0 And Me.Properties.ChangedBeobachter Then .ID_Entity = clsEnums.eLockEntity.Beobachter
-                    If get_GUIDs_Locked(clsTables.eTables.tblHerkunft).Count > 0 And Me.Properties.ChangedHerkunft Then .ID_Entity = clsEnums.eLockEntity.Herkunft
+                    If GUIDs_Locked(clsTables.eTables.tblGeometrie).Count > 0 And Me.Properties.ChangedOrte Then .ID_Entity = clsEnums.eLockEntity.OrteUndGebiete
+                    If GUIDs_Locked(clsTables.eTables.tblDaten).Count > 0 And Me.Properties.ChangedBeobachtungen Then .ID_Entity = clsEnums.eLockEntity.Beobachtungen
+                    If GUIDs_Locked(clsTables.eTables.tblDaten).Count > 0 And Me.Properties.ChangedBeobachtungen Then .ID_Entity = clsEnums.eLockEntity.Beobachtungen
+                    If GUIDs_Locked(clsTables.eTables.tblBeobachter).Count > 0 And Me.Properties.ChangedBeobachter Then .ID_Entity = clsEnums.eLockEntity.Beobachter
+                    If GUIDs_Locked(clsTables.eTables.tblHerkunft).Count > 0 And Me.Properties.ChangedHerkunft Then .ID_Entity = clsEnums.eLockEntity.Herkunft
 
                     If .ShowDialog(Application.System.MainWindow) = DialogResult.OK Then
                         'Schloss bei Beobachtungen deaktivieren:
@@ -539,66 +539,66 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
                             ' GUIDs the user unlocked in the dialog are registered with
                             ' LockItems. StopImport later re-enables the locks for entities
                             ' that have such items.
-                            oGUIDS_Success = .get_GUIDs_Disable_LockStatus(clsEnums.eLockEntity.Beobachtung)
-                            Application.NetObjects.LockItems.Add_GUIDs_Item(clsEnums.eLockEntity.Beobachtung, oGUIDS_Success)
+                            oGUIDS_Success = .GUIDs_Disable_LockStatus(clsEnums.eLockEntity.Beobachtungen)
+                            Application.NetObjects.LockItems.Add_GUIDs_Item(clsEnums.eLockEntity.Beobachtungen, oGUIDS_Success)
 
                             'Es existieren später keine temporären Locks mehr, die wieder aktiviert werden müssen
                             'Beobachtungen
-                            oItem_GUIDs = get_GUIDs_Locked(clsTables.eTables.tblBeobachtung).Copy
+                            oItem_GUIDs = GUIDs_Locked(clsTables.eTables.tblDaten).Copy
                             ' Unlocked GUIDs leave the locked lists of both observation
                             ' tables, so they are not removed from the updates below.
                             For k As Integer = 0 To oGUIDS_Success.Count - 1
                                 oItem_GUIDs.Remove(oGUIDS_Success(k))
                             Next
-                            set_GUIDs_Locked(clsTables.eTables.tblBeobachtung, oItem_GUIDs)
+                            GUIDs_Locked(clsTables.eTables.tblDaten) = oItem_GUIDs
 
-                            oItem_GUIDs = get_GUIDs_Locked(clsTables.eTables.tblBeobachtung_BirdBase).Copy
+                            oItem_GUIDs = GUIDs_Locked(clsTables.eTables.tblDaten).Copy
                             For k As Integer = 0 To oGUIDS_Success.Count - 1
                                 oItem_GUIDs.Remove(oGUIDS_Success(k))
                             Next
-                            set_GUIDs_Locked(clsTables.eTables.tblBeobachtung_BirdBase, oItem_GUIDs)
+                            GUIDs_Locked(clsTables.eTables.tblDaten) = oItem_GUIDs
 
-                            Application.NetObjects.LockItems.Items_Disable_Lock(clsEnums.eLockEntity.Beobachtung, False)
+                            Application.NetObjects.LockItems.Items_Disable_Lock(clsEnums.eLockEntity.Beobachtungen, False)
                         End If
 
                         If Me.Properties.ChangedOrte = True Then
-                            oGUIDS_Success = .get_GUIDs_Disable_LockStatus(clsEnums.eLockEntity.Ort)
-                            Application.NetObjects.LockItems.Add_GUIDs_Item(clsEnums.eLockEntity.Ort, oGUIDS_Success)
+                            oGUIDS_Success = .GUIDs_Disable_LockStatus(clsEnums.eLockEntity.OrteUndGebiete)
+                            Application.NetObjects.LockItems.Add_GUIDs_Item(clsEnums.eLockEntity.OrteUndGebiete, oGUIDS_Success)
 
                             'Es existieren später keine temporären Locks mehr, die wieder aktiviert werden müssen
-                            oItem_GUIDs = get_GUIDs_Locked(clsTables.eTables.tblOrt).Copy
+                            oItem_GUIDs = GUIDs_Locked(clsTables.eTables.tblGeometrie).Copy
                             For k As Integer = 0 To oGUIDS_Success.Count - 1
                                 oItem_GUIDs.Remove(oGUIDS_Success(k))
                             Next
-                            set_GUIDs_Locked(clsTables.eTables.tblOrt, oItem_GUIDs)
+                            GUIDs_Locked(clsTables.eTables.tblGeometrie) = oItem_GUIDs
 
-                            Application.NetObjects.LockItems.Items_Disable_Lock(clsEnums.eLockEntity.Ort, False)
+                            Application.NetObjects.LockItems.Items_Disable_Lock(clsEnums.eLockEntity.OrteUndGebiete, False)
                         End If
 
                         If Me.Properties.ChangedBeobachter = True Then
-                            oGUIDS_Success = .get_GUIDs_Disable_LockStatus(clsEnums.eLockEntity.Beobachter)
+                            oGUIDS_Success = .GUIDs_Disable_LockStatus(clsEnums.eLockEntity.Beobachter)
                             Application.NetObjects.LockItems.Add_GUIDs_Item(clsEnums.eLockEntity.Beobachter, oGUIDS_Success)
 
                             'Es existieren später keine temporären Locks mehr, die wieder aktiviert werden müssen
-                            oItem_GUIDs = get_GUIDs_Locked(clsTables.eTables.tblBeobachter).Copy
+                            oItem_GUIDs = GUIDs_Locked(clsTables.eTables.tblBeobachter).Copy
                             For k As Integer = 0 To oGUIDS_Success.Count - 1
                                 oItem_GUIDs.Remove(oGUIDS_Success(k))
                             Next
-                            set_GUIDs_Locked(clsTables.eTables.tblBeobachter, oItem_GUIDs)
+                            GUIDs_Locked(clsTables.eTables.tblBeobachter) = oItem_GUIDs
 
                             Application.NetObjects.LockItems.Items_Disable_Lock(clsEnums.eLockEntity.Beobachter, False)
                         End If
 
                         If Me.Properties.ChangedHerkunft = True Then
-                            oGUIDS_Success = .get_GUIDs_Disable_LockStatus(clsEnums.eLockEntity.Herkunft)
+                            oGUIDS_Success = .GUIDs_Disable_LockStatus(clsEnums.eLockEntity.Herkunft)
                             Application.NetObjects.LockItems.Add_GUIDs_Item(clsEnums.eLockEntity.Herkunft, oGUIDS_Success)
 
                             'Es existieren später keine temporären Locks mehr, die wieder aktiviert werden müssen
-                            oItem_GUIDs = get_GUIDs_Locked(clsTables.eTables.tblHerkunft).Copy
+                            oItem_GUIDs = GUIDs_Locked(clsTables.eTables.tblHerkunft).Copy
                             For k As Integer = 0 To oGUIDS_Success.Count - 1
                                 oItem_GUIDs.Remove(oGUIDS_Success(k))
                             Next
-                            set_GUIDs_Locked(clsTables.eTables.tblHerkunft, oItem_GUIDs)
+                            GUIDs_Locked(clsTables.eTables.tblHerkunft) = oItem_GUIDs
 
                             Application.NetObjects.LockItems.Items_Disable_Lock(clsEnums.eLockEntity.Herkunft, False)
                         End If
@@ -613,11 +613,11 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
 
         ' Whatever is still locked is removed only from the update lists. Inserts are
         ' unaffected.
-        If Me.Properties.ChangedBeobachtungen Then If RemoveGUIDsForUpdate(clsTables.eTables.tblBeobachtung, get_GUIDs_Locked(clsTables.eTables.tblBeobachtung)) = False Then Return False
-        If Me.Properties.ChangedBeobachtungen Then If RemoveGUIDsForUpdate(clsTables.eTables.tblBeobachtung_BirdBase, get_GUIDs_Locked(clsTables.eTables.tblBeobachtung_BirdBase)) = False Then Return False
-        If Me.Properties.ChangedOrte Then If RemoveGUIDsForUpdate(clsTables.eTables.tblOrt, get_GUIDs_Locked(clsTables.eTables.tblOrt)) = False Then Return False
-        If Me.Properties.ChangedBeobachter Then If RemoveGUIDsForUpdate(clsTables.eTables.tblBeobachter, get_GUIDs_Locked(clsTables.eTables.tblBeobachter)) = False Then Return False
-        If Me.Properties.ChangedHerkunft Then If RemoveGUIDsForUpdate(clsTables.eTables.tblHerkunft, get_GUIDs_Locked(clsTables.eTables.tblHerkunft)) = False Then Return False
+        If Me.Properties.ChangedBeobachtungen Then If RemoveGUIDsForUpdate(clsTables.eTables.tblDaten, GUIDs_Locked(clsTables.eTables.tblDaten)) = False Then Return False
+        If Me.Properties.ChangedBeobachtungen Then If RemoveGUIDsForUpdate(clsTables.eTables.tblDaten, GUIDs_Locked(clsTables.eTables.tblDaten)) = False Then Return False
+        If Me.Properties.ChangedOrte Then If RemoveGUIDsForUpdate(clsTables.eTables.tblGeometrie, GUIDs_Locked(clsTables.eTables.tblGeometrie)) = False Then Return False
+        If Me.Properties.ChangedBeobachter Then If RemoveGUIDsForUpdate(clsTables.eTables.tblBeobachter, GUIDs_Locked(clsTables.eTables.tblBeobachter)) = False Then Return False
+        If Me.Properties.ChangedHerkunft Then If RemoveGUIDsForUpdate(clsTables.eTables.tblHerkunft, GUIDs_Locked(clsTables.eTables.tblHerkunft)) = False Then Return False
 
         Return True
     End Function
@@ -627,11 +627,11 @@ Partial Public Class clsImport_MBCS_MultiBaseCS
     ''' </summary>
     Private Function RemoveGUIDsForUpdate(ByVal oTable As clsTables.eTables, ByVal oGUIDs As clsGUIDCollection) As Boolean
         Dim oItem_GUIDs As clsGUIDCollection
-        oItem_GUIDs = Me.get_GUIDs_Update(oTable).Copy
+        oItem_GUIDs = Me.GUIDs_Update(oTable).Copy
         For k As Integer = 0 To oGUIDs.Count - 1
             oItem_GUIDs.Remove(oGUIDs(k))
         Next
-        Me.set_GUIDs_Update(oTable, oItem_GUIDs)
+        Me.GUIDs_Update(oTable) = oItem_GUIDs
         Return True
     End Function
 #End Region

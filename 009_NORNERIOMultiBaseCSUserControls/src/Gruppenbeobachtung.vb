@@ -31,7 +31,7 @@ Partial Public Class Gruppenbeobachtung
   Private _frmSearchOrte As frmSearchOrte
   Private _Fundpunkt As clsFundpunkt
 
-  Private _GUID_Ort As String
+  Private _GUID_Ort As String = ""
   Private _Flag_Basisort As Boolean
   Private _GUID_Group_Prev As String
 

@@ -762,7 +762,7 @@ Partial Class Monitoring_Wolf_Anzahl
         Me.txtEinheit.TextActiveBackColor = System.Drawing.Color.White
         Me.txtEinheit.TextBackColor = System.Drawing.Color.White
         Me.txtEinheit.Ticks = CType(0, Long)
-        Me.txtEinheit.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.TextBoxCombo
+        Me.txtEinheit.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Normal
         Me.txtEinheit.Value = ""
         Me.txtEinheit.ValueMember = ""
         Me.txtEinheit.VisibleColumns = CType(resources.GetObject("txtEinheit.VisibleColumns"), System.Collections.Generic.List(Of String))

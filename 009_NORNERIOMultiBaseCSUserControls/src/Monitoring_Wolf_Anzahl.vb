@@ -103,39 +103,39 @@ Public Class Monitoring_Wolf_Anzahl
                 sValue = "0"
             End If
 
-            ' The unit list is rebuilt when it has no table yet or the Haplotyp dataset changed
+            ' The unit list is rebuilt when it has no table yet or the Einheit dataset changed
             ' since the stored Ticks. Otherwise only the values added earlier are cleared.
-            If txtEinheit.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.Haplotyp, txtEinheit.Ticks) Then
+            If txtEinheit.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.Einheit, txtEinheit.Ticks) Then
 
                 ' Listen initialisieren
                 DisplayMember.Clear()
-                ValueMember = _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Haplotyp)
+                ValueMember = _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Einheit)
 
                 ' Spaltennamen und Werte, die in der Such-Combo gesucht & angezeigt werden sollen
-                DisplayMember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Haplotyp))
+                DisplayMember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Einheit))
 
                 With txtEinheit
-                    .Type = FilterTextBox.eType.TextBoxCombo
+                    .Type = FilterTextBox.eType.Normal
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Haplotyp, True, 3, 0, "", ""),
-                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Haplotyp),
-                                  _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Haplotyp),
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Einheit, True, 3, 0, "", ""),
+                                  _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Einheit),
+                                  _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Einheit),
                                   DisplayMember)
                     .IsShowAllIfOnlyOneLeft = True
                     I = 1
                 End With
             Else
                 _App.NetObjects.ComboBoxDatasets.ClearValues(txtEinheit.DataTable,
-                                                             clsComboBoxDatasets.eComboDatasetTyp.Haplotyp)
+                                                             clsComboBoxDatasets.eComboDatasetTyp.Einheit)
             End If
             ' The current value is added to the list when absent, so a stored unit still shows
             ' even if the dataset does not contain it.
             If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtEinheit.DataTable,
-                                                                  clsComboBoxDatasets.eComboDatasetTyp.Haplotyp,
+                                                                  clsComboBoxDatasets.eComboDatasetTyp.Einheit,
                                                                   sValue) Then
                 ' Wert der Tabelle hinzufügen
                 _App.NetObjects.ComboBoxDatasets.AddValue(txtEinheit.DataTable,
-                                                          clsComboBoxDatasets.eComboDatasetTyp.Haplotyp,
+                                                          clsComboBoxDatasets.eComboDatasetTyp.Einheit,
                                                           sValue)
             End If
             If txtEinheit.MustRefresh Then
@@ -147,7 +147,7 @@ Public Class Monitoring_Wolf_Anzahl
 
             ' The dataset ticks are remembered, so later calls skip the rebuild until the dataset
             ' changes again.
-            txtEinheit.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(clsComboBoxDatasets.eComboDatasetTyp.Haplotyp)
+            txtEinheit.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(clsComboBoxDatasets.eComboDatasetTyp.Einheit)
         End If
 
     End Sub
@@ -182,7 +182,7 @@ Public Class Monitoring_Wolf_Anzahl
         ' All combo datasets are refreshed and the unit list is cleared before ClearData calls
         ' CheckCombo.
         If ReloadCombos Then
-            _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Alle)
+            _App.NetObjects.ComboBoxDatasets.Refresh()
             txtEinheit.ClearDataTable()
         End If
 

@@ -399,7 +399,7 @@ Partial Class Monitoring_Wolf_Genetik
         Me.txtHaplotyp.TextActiveBackColor = System.Drawing.Color.White
         Me.txtHaplotyp.TextBackColor = System.Drawing.Color.White
         Me.txtHaplotyp.Ticks = CType(0, Long)
-        Me.txtHaplotyp.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.LongTextDataTable
+        Me.txtHaplotyp.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtHaplotyp.Value = ""
         Me.txtHaplotyp.ValueMember = ""
         Me.txtHaplotyp.VisibleColumns = CType(resources.GetObject("txtHaplotyp.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -783,7 +783,7 @@ Partial Class Monitoring_Wolf_Genetik
         Me.txtGenetikprobe.TextActiveBackColor = System.Drawing.Color.White
         Me.txtGenetikprobe.TextBackColor = System.Drawing.Color.White
         Me.txtGenetikprobe.Ticks = CType(0, Long)
-        Me.txtGenetikprobe.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.LongTextDataTable
+        Me.txtGenetikprobe.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtGenetikprobe.Value = ""
         Me.txtGenetikprobe.ValueMember = ""
         Me.txtGenetikprobe.VisibleColumns = CType(resources.GetObject("txtGenetikprobe.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -843,7 +843,7 @@ Partial Class Monitoring_Wolf_Genetik
         Me.txtStatusGenetikprobe.TextActiveBackColor = System.Drawing.Color.White
         Me.txtStatusGenetikprobe.TextBackColor = System.Drawing.Color.White
         Me.txtStatusGenetikprobe.Ticks = CType(0, Long)
-        Me.txtStatusGenetikprobe.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.LongTextDataTable
+        Me.txtStatusGenetikprobe.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtStatusGenetikprobe.Value = ""
         Me.txtStatusGenetikprobe.ValueMember = ""
         Me.txtStatusGenetikprobe.VisibleColumns = CType(resources.GetObject("txtStatusGenetikprobe.VisibleColumns"), System.Collections.Generic.List(Of String))

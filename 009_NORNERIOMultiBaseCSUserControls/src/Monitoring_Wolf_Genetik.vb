@@ -79,7 +79,7 @@ Public Class Monitoring_Wolf_Genetik
             If IsNothing(_MonitoringDaten) Then _MonitoringDaten = New clsMonitoringDaten(_App)
             With _MonitoringDaten
                 .GUID_Daten = Me.GUID_Daten
-                .ID_MonitoringTyp = clsEnums.eAddInType.MonitoringWolf_Genetik
+                .ID_MonitoringTyp = clsEnums.eAddInType.Wolf_Genetik
             End With
             Return _MonitoringDaten
         End Get
@@ -104,74 +104,74 @@ Public Class Monitoring_Wolf_Genetik
             ' The list is rebuilt when the box has no table yet or the dataset changed since the
             ' stored Ticks. Otherwise the existing table is kept and ClearValues is applied to it.
             ' Or evaluates both operands, so IsUpdated runs even when the table is missing.
-            If txtStatusGenetikprobe.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.Monitoring_Genetikprobe_Status, txtStatusGenetikprobe.Ticks) Then
+            If txtStatusGenetikprobe.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz, txtStatusGenetikprobe.Ticks) Then
                 ListSubList.Clear()
-                ListSubList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Monitoring_Genetikprobe_Status))
+                ListSubList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz))
                 With txtStatusGenetikprobe
-                    .Type = Standard.Controls.FilterTextBox.eType.LongTextDataTable
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Monitoring_Genetikprobe_Status, True, 0, 0, "ID_Parameter=" & eCBParameter.MonitoringStatusGenetikprobe & ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Monitoring_Genetikprobe_Status), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Monitoring_Genetikprobe_Status), ListSubList)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz, True, 0, 0, "ID_Parameter=" & clsEnums.eMonitoringWolfGenetik.Genetikprobe & ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz), ListSubList)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtStatusGenetikprobe.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Monitoring_Genetikprobe_Status)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtStatusGenetikprobe.DataTable, clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz)
             End If
             ' A stored ID that is not in the list is added, so a record still shows its value
             ' instead of losing it on validate.
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtStatusGenetikprobe.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Monitoring_Genetikprobe_Status, sValue) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtStatusGenetikprobe.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Monitoring_Genetikprobe_Status, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtStatusGenetikprobe.DataTable, clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz, sValue) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtStatusGenetikprobe.DataTable, clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz, sValue)
             End If
             If txtStatusGenetikprobe.MustRefresh Then txtStatusGenetikprobe.Refresh()
             txtStatusGenetikprobe.Value = sValue
             ' Remembering the dataset's Ticks lets the next call skip the rebuild unless the
             ' dataset changed.
-            txtStatusGenetikprobe.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(clsComboBoxDatasets.eComboDatasetTyp.Monitoring_Genetikprobe_Status)
+            txtStatusGenetikprobe.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz)
         End If
 
         If Control Is txtHaplotyp Then
             If sValue.Trim = "" Then sValue = "0"
             If Not Standard.BaseClasses.clsGlobalFunctions.IsNumber(sValue.Trim) Then sValue = "0"
-            If txtHaplotyp.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.Monitoring_Genetikprobe_Status, txtHaplotyp.Ticks) Then
+            If txtHaplotyp.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz, txtHaplotyp.Ticks) Then
                 ListSubList.Clear()
-                ListSubList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Monitoring_Genetikprobe_Status))
+                ListSubList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz))
                 With txtHaplotyp
-                    .Type = Standard.Controls.FilterTextBox.eType.LongTextDataTable
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Monitoring_Genetikprobe_Status, True, 0, 0, "ID_Parameter=" & eCBParameter.MonitoringHaplotypGenetikprobe & ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Monitoring_Genetikprobe_Status), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Monitoring_Genetikprobe_Status), ListSubList)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz, True, 0, 0, "ID_Parameter=" & clsEnums.eMonitoringWolfGenetik.Haplotyp & ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz), ListSubList)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtHaplotyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Monitoring_Genetikprobe_Status)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtHaplotyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz)
             End If
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtHaplotyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Monitoring_Genetikprobe_Status, sValue) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtHaplotyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Monitoring_Genetikprobe_Status, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtHaplotyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz, sValue) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtHaplotyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz, sValue)
             End If
             If txtHaplotyp.MustRefresh Then txtHaplotyp.Refresh()
             txtHaplotyp.Value = sValue
-            txtHaplotyp.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(clsComboBoxDatasets.eComboDatasetTyp.Monitoring_Genetikprobe_Status)
+            txtHaplotyp.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz)
         End If
 
         If Control Is txtGenetikprobe Then
             If sValue.Trim = "" Then sValue = "0"
             If Not Standard.BaseClasses.clsGlobalFunctions.IsNumber(sValue.Trim) Then sValue = "0"
-            If txtGenetikprobe.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.Monitoring_Genetikprobe_Status, txtGenetikprobe.Ticks) Then
+            If txtGenetikprobe.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.IsUpdated(clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz, txtGenetikprobe.Ticks) Then
                 ListSubList.Clear()
-                ListSubList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Monitoring_Genetikprobe_Status))
+                ListSubList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz))
                 With txtGenetikprobe
-                    .Type = Standard.Controls.FilterTextBox.eType.LongTextDataTable
+                    .Type = Standard.Controls.FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Monitoring_Genetikprobe_Status, True, 0, 0, "ID_Parameter=" & eCBParameter.MonitoringTyp & ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Monitoring_Genetikprobe_Status), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Monitoring_Genetikprobe_Status), ListSubList)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz, True, 0, 0, "ID_Parameter=" & clsEnums.eMonitoringWolfGenetik.MaterialGenetikprobe & ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz), ListSubList)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtGenetikprobe.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Monitoring_Genetikprobe_Status)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtGenetikprobe.DataTable, clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz)
             End If
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtGenetikprobe.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Monitoring_Genetikprobe_Status, sValue) Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtGenetikprobe.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Monitoring_Genetikprobe_Status, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtGenetikprobe.DataTable, clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz, sValue) Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtGenetikprobe.DataTable, clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz, sValue)
             End If
             If txtGenetikprobe.MustRefresh Then txtGenetikprobe.Refresh()
             txtGenetikprobe.Value = sValue
-            txtGenetikprobe.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(clsComboBoxDatasets.eComboDatasetTyp.Monitoring_Genetikprobe_Status)
+            txtGenetikprobe.Ticks = _App.NetObjects.ComboBoxDatasets.Ticks(clsComboBoxDatasets.eComboDatasetTyp.MonitoringReferenz)
         End If
     End Sub
 #End Region
@@ -206,7 +206,7 @@ Public Class Monitoring_Wolf_Genetik
         ' Clearing the box tables leaves DataTable as Nothing, which forces CheckCombo to rebuild
         ' each list from the refreshed datasets.
         If ReloadCombos Then
-            _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.None)
+            _App.NetObjects.ComboBoxDatasets.Refresh()
             txtStatusGenetikprobe.ClearDataTable()
             txtHaplotyp.ClearDataTable()
             txtGenetikprobe.ClearDataTable()
@@ -221,30 +221,30 @@ Public Class Monitoring_Wolf_Genetik
         For Each row As DataRow In _Table.Rows
             ' A row with a null ID_Parameter becomes 0 and matches no case.
             Select Case Standard.Components.clsGlobalFunctions.NZ(row.Item("ID_Parameter"), 0)
-                Case eCBParameter.MonitoringStatusGenetikprobe
+                Case clsEnums.eMonitoringWolfGenetik.Genetikprobe
                     CheckCombo(txtStatusGenetikprobe, Standard.Components.clsGlobalFunctions.NZ(row.Item("ID_Referenz"), 0))
-                Case eCBParameter.MonitoringTyp
+                Case clsEnums.eMonitoringWolfGenetik.MaterialGenetikprobe
                     CheckCombo(txtGenetikprobe, Standard.Components.clsGlobalFunctions.NZ(row.Item("ID_Referenz"), 0))
-                Case eCBParameter.MonitoringProtokollnummer
+                Case clsEnums.eMonitoringWolfGenetik.Protokoll_Nr
                     txtProtokollNr.Value = Standard.Components.clsGlobalFunctions.NZ(row.Item("Wert"), "")
-                Case eCBParameter.MonitoringGenetikID
+                Case clsEnums.eMonitoringWolfGenetik.Genetik_ID
                     txtGenetikID.Value = Standard.Components.clsGlobalFunctions.NZ(row.Item("Wert"), "")
-                Case eCBParameter.MonitoringAnzahlProben
+                Case clsEnums.eMonitoringWolfGenetik.Anzahl_Proben
                     ' The count is read from Wert_Long, not Wert like the other text fields.
                     txtAnzahlProben.Value = Standard.Components.clsGlobalFunctions.NZ(row.Item("Wert_Long"), "")
-                Case eCBParameter.MonitoringKoerperstellen
+                Case clsEnums.eMonitoringWolfGenetik.Koerperstellen
                     txtKoerperstellen.Value = Standard.Components.clsGlobalFunctions.NZ(row.Item("Wert"), "")
-                Case eCBParameter.MonitoringHaplotypGenetikprobe
+                Case clsEnums.eMonitoringWolfGenetik.Haplotyp
                     CheckCombo(txtHaplotyp, Standard.Components.clsGlobalFunctions.NZ(row.Item("ID_Referenz"), 0))
-                Case eCBParameter.MonitoringIndividuum
+                Case clsEnums.eMonitoringWolfGenetik.Individuum
                     txtIndividuum.Value = Standard.Components.clsGlobalFunctions.NZ(row.Item("Wert"), "")
-                Case eCBParameter.MonitoringMutter
+                Case clsEnums.eMonitoringWolfGenetik.Elterntier_Mutter
                     txtMutter.Value = Standard.Components.clsGlobalFunctions.NZ(row.Item("Wert"), "")
-                Case eCBParameter.MonitoringVater
+                Case clsEnums.eMonitoringWolfGenetik.Elterntier_Vater
                     txtVater.Value = Standard.Components.clsGlobalFunctions.NZ(row.Item("Wert"), "")
-                Case eCBParameter.MonitoringErgebnis
+                Case clsEnums.eMonitoringWolfGenetik.Ergebnis
                     txtErgebnis.Value = Standard.Components.clsGlobalFunctions.NZ(row.Item("Wert"), "")
-                Case eCBParameter.MonitoringBemerkung
+                Case clsEnums.eMonitoringWolfGenetik.Bemerkung
                     txtBemerkung.Value = Standard.Components.clsGlobalFunctions.NZ(row.Item("Wert"), "")
             End Select
         Next
@@ -266,35 +266,35 @@ Public Class Monitoring_Wolf_Genetik
         _Table = MonitoringDaten.DataTable
         For Each row As DataRow In _Table.Rows
             Select Case Standard.Components.clsGlobalFunctions.NZ(row.Item("ID_Parameter"), 0)
-                Case eCBParameter.MonitoringStatusGenetikprobe
+                Case clsEnums.eMonitoringWolfGenetik.Genetikprobe
                     ' A non-numeric selection is stored as reference 0, the same value CheckCombo
                     ' uses for "none".
                     If Standard.BaseClasses.clsGlobalFunctions.IsNumber(txtStatusGenetikprobe.Value) Then row.Item("ID_Referenz") = CType(txtStatusGenetikprobe.Value, Integer) Else row.Item("ID_Referenz") = 0
-                Case eCBParameter.MonitoringHaplotypGenetikprobe
+                Case clsEnums.eMonitoringWolfGenetik.Haplotyp
                     If Standard.BaseClasses.clsGlobalFunctions.IsNumber(txtHaplotyp.Value) Then row.Item("ID_Referenz") = CType(txtHaplotyp.Value, Integer) Else row.Item("ID_Referenz") = 0
-                Case eCBParameter.MonitoringTyp
+                Case clsEnums.eMonitoringWolfGenetik.MaterialGenetikprobe
                     If Standard.BaseClasses.clsGlobalFunctions.IsNumber(txtGenetikprobe.Value) Then row.Item("ID_Referenz") = CType(txtGenetikprobe.Value, Integer) Else row.Item("ID_Referenz") = 0
-                Case eCBParameter.MonitoringProtokollnummer
+                Case clsEnums.eMonitoringWolfGenetik.Protokoll_Nr
                     ' Text values are trimmed, and an empty or blank entry is stored as DBNull
                     ' instead of an empty string.
                     If Not txtProtokollNr.Value.Trim = "" Then row.Item("Wert") = txtProtokollNr.Value.Trim Else row.Item("Wert") = DBNull.Value
-                Case eCBParameter.MonitoringGenetikID
+                Case clsEnums.eMonitoringWolfGenetik.Genetik_ID
                     If Not txtGenetikID.Value.Trim = "" Then row.Item("Wert") = txtGenetikID.Value.Trim Else row.Item("Wert") = DBNull.Value
-                Case eCBParameter.MonitoringIndividuum
+                Case clsEnums.eMonitoringWolfGenetik.Individuum
                     If Not txtIndividuum.Value.Trim = "" Then row.Item("Wert") = txtIndividuum.Value.Trim Else row.Item("Wert") = DBNull.Value
-                Case eCBParameter.MonitoringMutter
+                Case clsEnums.eMonitoringWolfGenetik.Elterntier_Mutter
                     If Not txtMutter.Value.Trim = "" Then row.Item("Wert") = txtMutter.Value.Trim Else row.Item("Wert") = DBNull.Value
-                Case eCBParameter.MonitoringVater
+                Case clsEnums.eMonitoringWolfGenetik.Elterntier_Vater
                     If Not txtVater.Value.Trim = "" Then row.Item("Wert") = txtVater.Value.Trim Else row.Item("Wert") = DBNull.Value
-                Case eCBParameter.MonitoringAnzahlProben
+                Case clsEnums.eMonitoringWolfGenetik.Anzahl_Proben
                     ' The count is stored only when it is numeric and greater than 0. For example,
                     ' "3" is stored as 3, while "0", "" or "x" become DBNull.
                     If Standard.BaseClasses.clsGlobalFunctions.IsNumber(txtAnzahlProben.Value) Then If CType(txtAnzahlProben.Value, Integer) > 0 Then row.Item("Wert_Long") = txtAnzahlProben.Value.Trim Else row.Item("Wert_Long") = DBNull.Value Else row.Item("Wert_Long") = DBNull.Value
-                Case eCBParameter.MonitoringKoerperstellen
+                Case clsEnums.eMonitoringWolfGenetik.Koerperstellen
                     If Not txtKoerperstellen.Value.Trim = "" Then row.Item("Wert") = txtKoerperstellen.Value.Trim Else row.Item("Wert") = DBNull.Value
-                Case eCBParameter.MonitoringErgebnis
+                Case clsEnums.eMonitoringWolfGenetik.Ergebnis
                     If Not txtErgebnis.Value.Trim = "" Then row.Item("Wert") = txtErgebnis.Value.Trim Else row.Item("Wert") = DBNull.Value
-                Case eCBParameter.MonitoringBemerkung
+                Case clsEnums.eMonitoringWolfGenetik.Bemerkung
                     If Not txtBemerkung.Value.Trim = "" Then row.Item("Wert") = txtBemerkung.Value.Trim Else row.Item("Wert") = DBNull.Value
             End Select
         Next

@@ -14,7 +14,7 @@ Partial Public Class Zusatzmodule
     Friend WithEvents cmdOrtShowMap As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
     Friend WithEvents ButtonSpecHeaderGroup1 As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
     Friend WithEvents cmdOrtEdit As ComponentFactory.Krypton.Toolkit.ButtonSpecHeaderGroup
-    Friend WithEvents Zusatzmodule_Details_Ort As Zusatzmodule_Details_Ort
+    Friend WithEvents Zusatzmodule_Details_Ort As DevEx.Zusatzmodule_Details_Ort
     Friend WithEvents Zusatzmodule_Details_Grossvoegel As Zusatzmodule_Details_Grossvoegel
     Friend WithEvents Zusatzmodule_Details_Fische_Standard As Zusatzmodule_Details_Fische_Standard
     Friend WithEvents Zusatzmodule_Daten_Großvoegel As Zusatzmodule_Daten_Grossvoegel

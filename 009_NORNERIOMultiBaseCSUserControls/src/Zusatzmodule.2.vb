@@ -253,7 +253,7 @@ Partial Public Class Zusatzmodule
             DetailModus = CType(CInt(_App.NetObjects.Registry.Get34uFormSetting(_App.Version.AppTitle, RegistryName, "DetailModus", CStr(104))), eDetailModus)
             RefreshDesign()
             ' Before initialisation there is no grid data to refresh, only the design is updated.
-            If _IsInit Then Navigate(eNavigation.Refresh)
+            If _IsInit Then RefreshData(True)
             RaiseEvent AddInTypeChanged()
             _App.NetObjects.Registry.Save34uFormSetting(_App.Version.AppTitle, cRegistryName, "LastAddInType", CStr(CInt(_AddInType)))
         End Set

@@ -19,7 +19,7 @@ Partial Public Class Zusatzmodule
     ''' in use.
     ''' </summary>
     Private _IsInit As Boolean = False
-    Private _AddInType As clsEnums.eAddInType = clsEnums.eAddInType.Allgemein
+    Private _AddInType As clsEnums.eAddInType = clsEnums.eAddInType.Unbekannt
     Private _DetailModus As eDetailModus = eDetailModus.GMapViewer
 
     Private _NavigationInProgress As Boolean = False
@@ -35,17 +35,17 @@ Partial Public Class Zusatzmodule
     Private WithEvents _ContextMenu_BeobachtungGroupBasisenNichtKartiert As System.Windows.Forms.ContextMenuStrip = New System.Windows.Forms.ContextMenuStrip
 
     ''' <summary>
-    ''' Returns the add-in id or ids as text. Allgemein gives an empty string. The two large-bird
+    ''' Returns the add-in id or ids as text. Unbekannt (all add-ins) gives an empty string. The two large-bird
     ''' types both give the same pair of integers joined by a comma with no space, so either type
     ''' matches the rows of both.
     ''' </summary>
     Private ReadOnly Property ID_AddIn_In_SQL As String
         Get
             Select Case AddInType
-                Case eAddInType.Allgemein
+                Case eAddInType.Unbekannt
                     Return ""
-                Case eAddInType.Ekat_Grossvoegel, eAddInType.Ekat_Grossvoegel_Horste
-                    Return CStr(CInt(eAddInType.Ekat_Grossvoegel)) & "," & CStr(CInt(eAddInType.Ekat_Grossvoegel_Horste))
+                Case eAddInType.Grossvoegel_Rastplatz, eAddInType.Grossvoegel_Brutplatz
+                    Return CStr(CInt(eAddInType.Grossvoegel_Rastplatz)) & "," & CStr(CInt(eAddInType.Grossvoegel_Brutplatz))
                 Case Else
                     Return CStr(CInt(AddInType))
             End Select
@@ -60,7 +60,7 @@ Partial Public Class Zusatzmodule
         Get
             Dim lst As New List(Of eDetailModus)
             Select Case AddInType
-                Case eAddInType.Biberrevier
+                Case eAddInType.Biber
                     lst.Add(eDetailModus.Biberrevierdetails)
                     lst.Add(eDetailModus.GMapViewer)
                     lst.Add(eDetailModus.Biberrevierkarte)
@@ -69,32 +69,32 @@ Partial Public Class Zusatzmodule
                     lst.Add(eDetailModus.Journal_Gefaehrdungen)
                     lst.Add(eDetailModus.Journal_Konflikte)
                     lst.Add(eDetailModus.Journal_Massnahmen)
-                Case eAddInType.Amphibien
-                    lst.Add(eDetailModus.GMapViewer)
-                    lst.Add(eDetailModus.Ortsdaten)
-                Case eAddInType.Fledermaeuse
+                ' set aside: eAddInType has no Amphibien (the branch below with it): Case eAddInType.Amphibien
+                    ' lst.Add(eDetailModus.GMapViewer)
+                    ' lst.Add(eDetailModus.Ortsdaten)
+                Case eAddInType.Fledermaus
                     lst.Add(eDetailModus.GMapViewer)
                     lst.Add(eDetailModus.Ortsdaten)
                     lst.Add(eDetailModus.Fledermaeuse_Details)
                     lst.Add(eDetailModus.Dokumentation)
-                Case eAddInType.Allgemein
+                Case eAddInType.Unbekannt
                     lst.Add(eDetailModus.GMapViewer)
                     lst.Add(eDetailModus.Ortsdaten)
                     lst.Add(eDetailModus.Journal_Gefaehrdungen)
                     lst.Add(eDetailModus.Journal_Konflikte)
                     lst.Add(eDetailModus.Journal_Massnahmen)
-                Case eAddInType.Reptilien
-                    lst.Add(eDetailModus.GMapViewer)
-                    lst.Add(eDetailModus.Ortsdaten)
+                ' set aside: eAddInType has no Reptilien (the branch below with it): Case eAddInType.Reptilien
+                    ' lst.Add(eDetailModus.GMapViewer)
+                    ' lst.Add(eDetailModus.Ortsdaten)
                 Case eAddInType.Fische
                     lst.Add(eDetailModus.Fische_Details)
                     lst.Add(eDetailModus.GMapViewer)
                     lst.Add(eDetailModus.Ortsdaten)
-                Case eAddInType.Ekat_Grossvoegel
+                Case eAddInType.Grossvoegel_Rastplatz
                     lst.Add(eDetailModus.Großvoegel_Details)
                     lst.Add(eDetailModus.GMapViewer)
                     lst.Add(eDetailModus.Ortsdaten)
-                Case eAddInType.Ekat_Gewoelle
+                Case eAddInType.Gewoelle
                     lst.Add(eDetailModus.Gewoelle_Details)
                     lst.Add(eDetailModus.GMapViewer)
                     lst.Add(eDetailModus.Ortsdaten)
@@ -183,7 +183,7 @@ Partial Public Class Zusatzmodule
     Private ReadOnly Property GUID_Herkunft As String
         Get
             Select Case AddInType
-                Case eAddInType.Ekat_Gewoelle
+                Case eAddInType.Gewoelle
                     Return Zusatzmodule_Daten_Gewoelle.GUID_Herkunft
             End Select
             Return ""
@@ -193,7 +193,7 @@ Partial Public Class Zusatzmodule
     Private ReadOnly Property GUID_Sammlung As String
         Get
             Select Case AddInType
-                Case eAddInType.Ekat_Gewoelle
+                Case eAddInType.Gewoelle
                     Return Zusatzmodule_Daten_Gewoelle.GUID_Sammlung
             End Select
             Return ""
@@ -203,7 +203,7 @@ Partial Public Class Zusatzmodule
     Private ReadOnly Property GUID_Bestimmer As String
         Get
             Select Case AddInType
-                Case eAddInType.Ekat_Gewoelle
+                Case eAddInType.Gewoelle
                     Return Zusatzmodule_Daten_Gewoelle.GUID_Bestimmer
             End Select
             Return ""
@@ -424,7 +424,7 @@ Partial Public Class Zusatzmodule
 
         'allgemein
         Select Case _AddInType
-            Case eAddInType.Ekat_Gewoelle
+            Case eAddInType.Gewoelle
                 ' Write protection is passed to the pellet control first, so CanEdit is read after
                 ' that control has the current flag. The comparison avoids setting the same value
                 ' again.
@@ -437,7 +437,7 @@ Partial Public Class Zusatzmodule
         ' no parent.
         cmdGotoParent.Visible = False
         Select Case _AddInType
-            Case eAddInType.Biberrevier
+            Case eAddInType.Biber
 
                 If Not Ort Is Nothing Then
 

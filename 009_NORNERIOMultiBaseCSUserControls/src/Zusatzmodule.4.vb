@@ -224,7 +224,7 @@ Partial Public Class Zusatzmodule
         tok_col = tok_cols.Split("|"c)
 
         With _ColSelection
-            .AddType("Zusatzmodule")
+            .AddType("Zusatzmodule", Nothing)
             ' Every field is offered, not just the visible ones. A field is pre-checked only if
             ' its name (trimmed, case-insensitive) is in the stored list. Blank field names are
             ' skipped.
@@ -279,7 +279,7 @@ Partial Public Class Zusatzmodule
                 Case clsEnums.eAddInType.Gewoelle
                     ' If storing fails, the method stops and keeps the current record. The cursor
                     ' has to be reset here because the normal reset at the end is skipped.
-                    If Zusatzmodule_Daten_Gewoelle.Store(True) = False Then
+                    If Zusatzmodule_Daten_Gewoelle.Store(True, "") = False Then
                         Me.UseWaitCursor = False
                         Me.Cursor = Cursors.Default
                         Return

@@ -46,25 +46,25 @@ Partial Public Class Zusatzmodule
         End If
 
         Select Case Direction
-            Case clsEnums.eNavigation.First
+            Case clsEnums.eNavigation.FirstItem
                 If IsUseAufnahme Then
                     GUID_Aufnahme = _App.NetObjects.Functions.GetGUID_Aufnahme_First(_App, ID_AddIn_In_SQL)
                 Else
                     GUID_Ort = _App.NetObjects.Functions.GetGUID_Ort_First(_App, _App.Optionen.AddInSettings.IsSortAlphabetic, ID_AddIn_In_SQL)
                 End If
-            Case clsEnums.eNavigation.Prev
+            Case clsEnums.eNavigation.PrevItem
                 If IsUseAufnahme Then
                     GUID_Aufnahme = _App.NetObjects.Functions.GetGUID_Aufnahme_Prev(_App, GUID_Aufnahme, ID_AddIn_In_SQL)
                 Else
                     GUID_Ort = _App.NetObjects.Functions.GetGUID_Ort_Prev(_App, GUID_Ort, _App.Optionen.AddInSettings.IsSortAlphabetic, ID_AddIn_In_SQL)
                 End If
-            Case clsEnums.eNavigation.Next
+            Case clsEnums.eNavigation.NextItem
                 If IsUseAufnahme Then
                     GUID_Aufnahme = _App.NetObjects.Functions.GetGUID_Aufnahme_Next(_App, GUID_Aufnahme, ID_AddIn_In_SQL)
                 Else
                     GUID_Ort = _App.NetObjects.Functions.GetGUID_Ort_Next(_App, GUID_Ort, _App.Optionen.AddInSettings.IsSortAlphabetic, ID_AddIn_In_SQL)
                 End If
-            Case clsEnums.eNavigation.Last
+            Case clsEnums.eNavigation.LastItem
                 If IsUseAufnahme Then
                     GUID_Aufnahme = _App.NetObjects.Functions.GetGUID_Aufnahme_Last(_App, ID_AddIn_In_SQL)
                 Else
@@ -83,13 +83,13 @@ Partial Public Class Zusatzmodule
         Dim IsOk As Boolean = True
         Select Case AddInType
             ' Only owl-pellet data is stored, and the other types return True.
-            Case clsEnums.eAddInType.Auswertung
+            ' set aside: no such add-in type: Case clsEnums.eAddInType.Auswertung
             Case clsEnums.eAddInType.Gewoelle
                 IsOk = Zusatzmodule_Daten_Gewoelle.Store(DeleteIfNoBeobachtungen, ErrorMsg)
                 If Zusatzmodule_Details_Gewoelle.Visible = True Then Zusatzmodule_Details_Gewoelle.RefreshData(True)
-            Case clsEnums.eAddInType.GPS
-            Case clsEnums.eAddInType.Hydrographie
-            Case clsEnums.eAddInType.Vegetation
+            ' set aside: no such add-in type: Case clsEnums.eAddInType.GPS
+            ' set aside: no such add-in type: Case clsEnums.eAddInType.Hydrographie
+            ' set aside: no such add-in type: Case clsEnums.eAddInType.Vegetation
         End Select
         If Not IsOk Then
             If ShowErrorMsg Then

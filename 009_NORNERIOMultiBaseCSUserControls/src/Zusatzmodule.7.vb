@@ -43,23 +43,23 @@ Partial Public Class Zusatzmodule
 
             ' These cases only change the module type. They store nothing and add nothing.
             Case 1
-                AddInType = eAddInType.Biberrevier
+                AddInType = eAddInType.Biber
             Case 4
-                AddInType = eAddInType.trackpoint
+                AddInType = eAddInType.Fische
             Case 25
-                AddInType = eAddInType.Fallenstandort
+                AddInType = eAddInType.Fischotter
             Case 2
-                AddInType = eAddInType.Tierfund
+                AddInType = eAddInType.Fledermaus
             Case 6
-                AddInType = eAddInType.Ruderalstelle
+                AddInType = eAddInType.Grossvoegel_Brutplatz
             Case 7
-                AddInType = eAddInType.Uferstelle
+                AddInType = eAddInType.Grossvoegel_Rastplatz
             Case 5
-                AddInType = eAddInType.Biotop
+                AddInType = eAddInType.Gewoelle
             Case 3
-                AddInType = eAddInType.Allgemein
+                AddInType = eAddInType.Unbekannt
             Case 0
-                AddInType = eAddInType.Kartierpunkt
+                AddInType = eAddInType.Unbekannt
 
             ' These cases only switch the detail view. They store nothing.
             Case 103
@@ -148,65 +148,65 @@ Partial Public Class Zusatzmodule
             Case 400002
                 If Not CanAddBeobachtung Then Exit Sub
                 If Not Aufnahme_Store(True, "", False) Then Exit Sub
-                RaiseEvent AddBeobachtung(eKategorie.Punkt, AddInType, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
+                RaiseEvent AddBeobachtung(eKategorie.Amphibien_Reptilien, AddInType, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
 
                 Aufnahme_Store(False, "", True)
 
             Case 400003
                 If Not CanAddBeobachtung Then Exit Sub
                 If Not Aufnahme_Store(True, "", False) Then Exit Sub
-                RaiseEvent AddBeobachtung(eKategorie.Linie, AddInType, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
+                RaiseEvent AddBeobachtung(eKategorie.Fische, AddInType, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
 
                 Aufnahme_Store(False, "", True)
 
             Case 400004
                 If Not CanAddBeobachtung Then Exit Sub
                 If Not Aufnahme_Store(True, "", False) Then Exit Sub
-                RaiseEvent AddBeobachtung(eKategorie.Flaeche, AddInType, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
+                RaiseEvent AddBeobachtung(eKategorie.Saeugetiere, AddInType, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
 
                 Aufnahme_Store(False, "", True)
 
             Case 400005
                 If Not CanAddBeobachtung Then Exit Sub
                 If Not Aufnahme_Store(True, "", False) Then Exit Sub
-                RaiseEvent AddBeobachtung(eKategorie.Track, AddInType, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
+                RaiseEvent AddBeobachtung(eKategorie.Voegel, AddInType, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
 
                 Aufnahme_Store(False, "", True)
 
             Case 400006
                 If Not CanAddBeobachtung Then Exit Sub
                 If Not Aufnahme_Store(True, "", False) Then Exit Sub
-                RaiseEvent AddBeobachtung(eKategorie.Route, AddInType, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
+                RaiseEvent AddBeobachtung(eKategorie.Wirbellose, AddInType, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
 
                 Aufnahme_Store(False, "", True)
 
             Case 400007
                 If Not CanAddBeobachtung Then Exit Sub
                 If Not Aufnahme_Store(True, "", False) Then Exit Sub
-                RaiseEvent AddBeobachtung(eKategorie.Kreis, AddInType, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
+                RaiseEvent AddBeobachtung(eKategorie.Pflanzen, AddInType, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
 
                 Aufnahme_Store(False, "", True)
 
             Case 400008
                 If Not CanAddBeobachtung Then Exit Sub
                 If Not Aufnahme_Store(True, "", False) Then Exit Sub
-                RaiseEvent AddBeobachtung(eKategorie.Rechteck, AddInType, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
+                RaiseEvent AddBeobachtung(eKategorie.Pilze, AddInType, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
 
                 Aufnahme_Store(False, "", True)
 
             Case 400010
                 If Not CanAddBeobachtung Then Exit Sub
                 If Not Aufnahme_Store(True, "", False) Then Exit Sub
-                ' Codes ending in 10 and 11 always use a fixed module type, Ruderalstelle or
-                ' Uferstelle, whatever AddInType is currently selected.
-                RaiseEvent AddBeobachtung(eKategorie.Track, eAddInType.Ruderalstelle, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
+                ' Codes ending in 10 and 11 always use a fixed module type, Grossvoegel_Brutplatz or
+                ' Grossvoegel_Rastplatz, whatever AddInType is currently selected.
+                RaiseEvent AddBeobachtung(eKategorie.Voegel, eAddInType.Grossvoegel_Brutplatz, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
 
                 Aufnahme_Store(False, "", True)
 
             Case 400011
                 If Not CanAddBeobachtung Then Exit Sub
                 If Not Aufnahme_Store(True, "", False) Then Exit Sub
-                RaiseEvent AddBeobachtung(eKategorie.Track, eAddInType.Uferstelle, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
+                RaiseEvent AddBeobachtung(eKategorie.Voegel, eAddInType.Grossvoegel_Rastplatz, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
 
                 Aufnahme_Store(False, "", True)
 
@@ -251,7 +251,7 @@ Partial Public Class Zusatzmodule
                 ' call has already run.
                 If frmDetail.ShowDialog = Windows.Forms.DialogResult.OK Then
                     sHeader = frmDetail.Value
-                    RaiseEvent AddBeobachtung(AddInDataList.ID_Kategorie, eAddInType.Biberrevier, sHeader, False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
+                    RaiseEvent AddBeobachtung(AddInDataList.ID_Kategorie, eAddInType.Biber, sHeader, False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
 
                     Aufnahme_Store(False, "", True)
 
@@ -261,54 +261,54 @@ Partial Public Class Zusatzmodule
                 If Not CanAddBeobachtung Then Exit Sub
                 If Not Aufnahme_Store(True, "", False) Then Exit Sub
                 ' The 500xxx codes repeat the 400xxx ones with the fourth argument set to True.
-                RaiseEvent AddBeobachtung(eKategorie.Punkt, AddInType, "", True, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
+                RaiseEvent AddBeobachtung(eKategorie.Amphibien_Reptilien, AddInType, "", True, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
                 Aufnahme_Store(False, "", True)
 
             Case 500003
                 If Not CanAddBeobachtung Then Exit Sub
                 If Not Aufnahme_Store(True, "", False) Then Exit Sub
-                RaiseEvent AddBeobachtung(eKategorie.Linie, AddInType, "", True, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
+                RaiseEvent AddBeobachtung(eKategorie.Fische, AddInType, "", True, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
                 Aufnahme_Store(False, "", True)
 
             Case 500004
                 If Not CanAddBeobachtung Then Exit Sub
                 If Not Aufnahme_Store(True, "", False) Then Exit Sub
-                RaiseEvent AddBeobachtung(eKategorie.Flaeche, AddInType, "", True, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
+                RaiseEvent AddBeobachtung(eKategorie.Saeugetiere, AddInType, "", True, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
 
                 Aufnahme_Store(False, "", True)
 
             Case 500005
                 If Not CanAddBeobachtung Then Exit Sub
                 If Not Aufnahme_Store(True, "", False) Then Exit Sub
-                RaiseEvent AddBeobachtung(eKategorie.Track, AddInType, "", True, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
+                RaiseEvent AddBeobachtung(eKategorie.Voegel, AddInType, "", True, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
 
                 Aufnahme_Store(False, "", True)
 
             Case 500006
                 If Not CanAddBeobachtung Then Exit Sub
                 If Not Aufnahme_Store(True, "", False) Then Exit Sub
-                RaiseEvent AddBeobachtung(eKategorie.Route, AddInType, "", True, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
+                RaiseEvent AddBeobachtung(eKategorie.Wirbellose, AddInType, "", True, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
 
                 Aufnahme_Store(False, "", True)
 
             Case 500007
                 If Not CanAddBeobachtung Then Exit Sub
                 If Not Aufnahme_Store(True, "", False) Then Exit Sub
-                RaiseEvent AddBeobachtung(eKategorie.Kreis, AddInType, "", True, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
+                RaiseEvent AddBeobachtung(eKategorie.Pflanzen, AddInType, "", True, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
 
                 Aufnahme_Store(False, "", True)
 
             Case 500008
                 If Not CanAddBeobachtung Then Exit Sub
                 If Not Aufnahme_Store(True, "", False) Then Exit Sub
-                RaiseEvent AddBeobachtung(eKategorie.Rechteck, AddInType, "", True, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
+                RaiseEvent AddBeobachtung(eKategorie.Pilze, AddInType, "", True, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
 
                 Aufnahme_Store(False, "", True)
 
             Case 500010
                 If Not CanAddBeobachtung Then Exit Sub
                 If Not Aufnahme_Store(True, "", False) Then Exit Sub
-                RaiseEvent AddBeobachtung(eKategorie.Track, eAddInType.Ruderalstelle, "", True, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
+                RaiseEvent AddBeobachtung(eKategorie.Voegel, eAddInType.Grossvoegel_Brutplatz, "", True, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
 
                 Aufnahme_Store(False, "", True)
 
@@ -316,62 +316,62 @@ Partial Public Class Zusatzmodule
                 If Not CanAddBeobachtung Then Exit Sub
                 If Not Aufnahme_Store(True, "", False) Then Exit Sub
 
-                RaiseEvent AddBeobachtung(eKategorie.Track, eAddInType.Uferstelle, "", True, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
+                RaiseEvent AddBeobachtung(eKategorie.Voegel, eAddInType.Grossvoegel_Rastplatz, "", True, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, False)
                 Aufnahme_Store(False, "", True)
 
             Case 700002
                 If Not CanAddBeobachtung Then Exit Sub
                 If Not Aufnahme_Store(True, "", False) Then Exit Sub
                 ' The 700xxx codes repeat the 400xxx ones with the last argument set to True.
-                RaiseEvent AddBeobachtung(eKategorie.Punkt, AddInType, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, True)
+                RaiseEvent AddBeobachtung(eKategorie.Amphibien_Reptilien, AddInType, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, True)
                 Aufnahme_Store(False, "", True)
 
             Case 700003
                 If Not CanAddBeobachtung Then Exit Sub
                 If Not Aufnahme_Store(True, "", False) Then Exit Sub
-                RaiseEvent AddBeobachtung(eKategorie.Linie, AddInType, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, True)
+                RaiseEvent AddBeobachtung(eKategorie.Fische, AddInType, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, True)
                 Aufnahme_Store(False, "", True)
 
             Case 700004
                 If Not CanAddBeobachtung Then Exit Sub
                 If Not Aufnahme_Store(True, "", False) Then Exit Sub
-                RaiseEvent AddBeobachtung(eKategorie.Flaeche, AddInType, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, True)
+                RaiseEvent AddBeobachtung(eKategorie.Saeugetiere, AddInType, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, True)
                 Aufnahme_Store(False, "", True)
 
             Case 700005
                 If Not CanAddBeobachtung Then Exit Sub
                 If Not Aufnahme_Store(True, "", False) Then Exit Sub
-                RaiseEvent AddBeobachtung(eKategorie.Track, AddInType, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, True)
+                RaiseEvent AddBeobachtung(eKategorie.Voegel, AddInType, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, True)
                 Aufnahme_Store(False, "", True)
 
             Case 700006
                 If Not CanAddBeobachtung Then Exit Sub
                 If Not Aufnahme_Store(True, "", False) Then Exit Sub
-                RaiseEvent AddBeobachtung(eKategorie.Route, AddInType, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, True)
+                RaiseEvent AddBeobachtung(eKategorie.Wirbellose, AddInType, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, True)
                 Aufnahme_Store(False, "", True)
 
             Case 700007
                 If Not CanAddBeobachtung Then Exit Sub
                 If Not Aufnahme_Store(True, "", False) Then Exit Sub
-                RaiseEvent AddBeobachtung(eKategorie.Kreis, AddInType, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, True)
+                RaiseEvent AddBeobachtung(eKategorie.Pflanzen, AddInType, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, True)
                 Aufnahme_Store(False, "", True)
 
             Case 700008
                 If Not CanAddBeobachtung Then Exit Sub
                 If Not Aufnahme_Store(True, "", False) Then Exit Sub
-                RaiseEvent AddBeobachtung(eKategorie.Rechteck, AddInType, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, True)
+                RaiseEvent AddBeobachtung(eKategorie.Pilze, AddInType, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, True)
                 Aufnahme_Store(False, "", True)
 
             Case 700010
                 If Not CanAddBeobachtung Then Exit Sub
                 If Not Aufnahme_Store(True, "", False) Then Exit Sub
-                RaiseEvent AddBeobachtung(eKategorie.Track, eAddInType.Ruderalstelle, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, True)
+                RaiseEvent AddBeobachtung(eKategorie.Voegel, eAddInType.Grossvoegel_Brutplatz, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, True)
                 Aufnahme_Store(False, "", True)
 
             Case 700011
                 If Not CanAddBeobachtung Then Exit Sub
                 If Not Aufnahme_Store(True, "", False) Then Exit Sub
-                RaiseEvent AddBeobachtung(eKategorie.Track, eAddInType.Uferstelle, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, True)
+                RaiseEvent AddBeobachtung(eKategorie.Voegel, eAddInType.Grossvoegel_Rastplatz, "", False, GUID_Aufnahme, GUID_Herkunft, GUID_Sammlung, GUID_Bestimmer, True)
                 Aufnahme_Store(False, "", True)
 
         End Select

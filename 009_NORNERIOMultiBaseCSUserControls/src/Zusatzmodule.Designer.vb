@@ -20,7 +20,7 @@ Partial Class Zusatzmodule
         Me.Zusatzmodule_Details_Biber = New NORNERIO.MultiBaseCS.UserControls.Zusatzmodule_Details_Biber()
         Me.Zusatzmodule_Details_Gewoelle = New NORNERIO.MultiBaseCS.UserControls.Zusatzmodule_Details_Gewoelle()
         Me.GMapViewer = New NORNERIO.MultiBaseCS.BaseClasses.GMapViewer()
-        Me.Zusatzmodule_Details_Ort = New NORNERIO.MultiBaseCS.UserControls.Zusatzmodule_Details_Ort()
+        Me.Zusatzmodule_Details_Ort = New NORNERIO.MultiBaseCS.UserControls.DevEx.Zusatzmodule_Details_Ort()
         Me.Zusatzmodule_Details_Grossvoegel = New NORNERIO.MultiBaseCS.UserControls.Zusatzmodule_Details_Grossvoegel()
         Me.Zusatzmodule_Details_Fische_Standard = New NORNERIO.MultiBaseCS.UserControls.Zusatzmodule_Details_Fische_Standard()
         Me.HeaderOrt = New ComponentFactory.Krypton.Toolkit.KryptonHeaderGroup()
@@ -227,7 +227,7 @@ Partial Class Zusatzmodule
         Me.GMapViewer.IsShowRaster = False
         Me.GMapViewer.IsShowToolTips = False
         Me.GMapViewer.Location = New System.Drawing.Point(124, 105)
-        Me.GMapViewer.MapFunction = NORNERIO.Standard.GIS.GMapViewer.eMapFunction.SelectLocationNewParent
+        Me.GMapViewer.MapFunction = NORNERIO.Standard.GIS.GMapViewer.eMapFunction.MapClick
         Me.GMapViewer.Name = "GMapViewer"
         Me.GMapViewer.Size = New System.Drawing.Size(65, 61)
         Me.GMapViewer.StatusBarVisible = False
@@ -361,7 +361,7 @@ Partial Class Zusatzmodule
         '
         'Zusatzmodule_Daten
         '
-        Me.Zusatzmodule_Daten.AddInType = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eAddInType.Base
+        Me.Zusatzmodule_Daten.AddInType = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eAddInType.Unbekannt
         Me.Zusatzmodule_Daten.Application = Nothing
         Me.Zusatzmodule_Daten.AutoScroll = True
         Me.Zusatzmodule_Daten.AutoScrollMinSize = New System.Drawing.Size(0, 250)

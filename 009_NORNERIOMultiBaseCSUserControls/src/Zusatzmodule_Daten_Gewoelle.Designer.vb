@@ -90,7 +90,7 @@ Partial Class Zusatzmodule_Daten_Gewoelle
         Me.txtBestimmer.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtBestimmer.DataFilter = ""
         Me.txtBestimmer.DataTable = Nothing
-        Me.txtBestimmer.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.None
+        Me.txtBestimmer.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtBestimmer.DisplayMember = ""
         Me.txtBestimmer.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtBestimmer.ExcludeSearchColumns = CType(resources.GetObject("txtBestimmer.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -138,7 +138,7 @@ Partial Class Zusatzmodule_Daten_Gewoelle
         Me.txtBestimmer.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBestimmer.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtBestimmer.Ticks = CType(0, Long)
-        Me.txtBestimmer.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Auto
+        Me.txtBestimmer.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtBestimmer.Value = ""
         Me.txtBestimmer.ValueMember = ""
         Me.txtBestimmer.VisibleColumns = CType(resources.GetObject("txtBestimmer.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -162,7 +162,7 @@ Partial Class Zusatzmodule_Daten_Gewoelle
         Me.txtSammlung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtSammlung.DataFilter = ""
         Me.txtSammlung.DataTable = Nothing
-        Me.txtSammlung.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.None
+        Me.txtSammlung.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtSammlung.DisplayMember = ""
         Me.txtSammlung.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtSammlung.ExcludeSearchColumns = CType(resources.GetObject("txtSammlung.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -210,7 +210,7 @@ Partial Class Zusatzmodule_Daten_Gewoelle
         Me.txtSammlung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtSammlung.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtSammlung.Ticks = CType(0, Long)
-        Me.txtSammlung.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Auto
+        Me.txtSammlung.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtSammlung.Value = ""
         Me.txtSammlung.ValueMember = ""
         Me.txtSammlung.VisibleColumns = CType(resources.GetObject("txtSammlung.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -300,7 +300,7 @@ Partial Class Zusatzmodule_Daten_Gewoelle
         Me.txtHerkunft.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtHerkunft.DataFilter = ""
         Me.txtHerkunft.DataTable = Nothing
-        Me.txtHerkunft.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.None
+        Me.txtHerkunft.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtHerkunft.DisplayMember = ""
         Me.txtHerkunft.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtHerkunft.ExcludeSearchColumns = CType(resources.GetObject("txtHerkunft.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -348,7 +348,7 @@ Partial Class Zusatzmodule_Daten_Gewoelle
         Me.txtHerkunft.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtHerkunft.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtHerkunft.Ticks = CType(0, Long)
-        Me.txtHerkunft.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Auto
+        Me.txtHerkunft.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtHerkunft.Value = ""
         Me.txtHerkunft.ValueMember = ""
         Me.txtHerkunft.VisibleColumns = CType(resources.GetObject("txtHerkunft.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -363,7 +363,7 @@ Partial Class Zusatzmodule_Daten_Gewoelle
         Me.txtBeutegreifer.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtBeutegreifer.DataFilter = ""
         Me.txtBeutegreifer.DataTable = Nothing
-        Me.txtBeutegreifer.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.None
+        Me.txtBeutegreifer.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtBeutegreifer.DisplayMember = ""
         Me.txtBeutegreifer.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtBeutegreifer.ExcludeSearchColumns = CType(resources.GetObject("txtBeutegreifer.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -411,7 +411,7 @@ Partial Class Zusatzmodule_Daten_Gewoelle
         Me.txtBeutegreifer.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBeutegreifer.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtBeutegreifer.Ticks = CType(0, Long)
-        Me.txtBeutegreifer.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Auto
+        Me.txtBeutegreifer.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtBeutegreifer.Value = ""
         Me.txtBeutegreifer.ValueMember = ""
         Me.txtBeutegreifer.VisibleColumns = CType(resources.GetObject("txtBeutegreifer.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -426,7 +426,7 @@ Partial Class Zusatzmodule_Daten_Gewoelle
         Me.txtBeobachter.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtBeobachter.DataFilter = ""
         Me.txtBeobachter.DataTable = Nothing
-        Me.txtBeobachter.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.None
+        Me.txtBeobachter.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtBeobachter.DisplayMember = ""
         Me.txtBeobachter.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtBeobachter.ExcludeSearchColumns = CType(resources.GetObject("txtBeobachter.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
@@ -474,7 +474,7 @@ Partial Class Zusatzmodule_Daten_Gewoelle
         Me.txtBeobachter.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBeobachter.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtBeobachter.Ticks = CType(0, Long)
-        Me.txtBeobachter.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Auto
+        Me.txtBeobachter.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtBeobachter.Value = ""
         Me.txtBeobachter.ValueMember = ""
         Me.txtBeobachter.VisibleColumns = CType(resources.GetObject("txtBeobachter.VisibleColumns"), System.Collections.Generic.List(Of String))

@@ -60,10 +60,10 @@ Public Class Zusatzmodule_Daten_Gewoelle
 
             If _Aufnahme.GUID_Aufnahme.Trim <> "" Then
                 oUser = _App.User
-                If oUser.HasRights(eUserRights.Edit, _Aufnahme.GUID_User, sNotAllowed, "") = False Then Return False
+                If oUser.HasRights(eUserRights.eEdit, _Aufnahme.GUID_User, sNotAllowed, "") = False Then Return False
             Else
                 oUser = _App.User
-                If oUser.HasRights(eUserRights.Add, "", sNotAllowed, "") = False Then Return False
+                If oUser.HasRights(eUserRights.eAddNew, "", sNotAllowed, "") = False Then Return False
             End If
 
             Return True
@@ -562,24 +562,24 @@ Public Class Zusatzmodule_Daten_Gewoelle
         If Control Is txtBeobachter Then
             If sValue.Trim = "" Then sValue = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Guid.Empty.ToString)
 
-            ' Beobachter and Bestimmer use the same dataset type, tblSammler_DataDefault.
-            If txtBeobachter.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.tblSammler_DataDefault) = False Then
+            ' Beobachter and Bestimmer use the same dataset type, Beobachter.
+            If txtBeobachter.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Beobachter) = False Then
                 oValues.Clear()
-                oValues.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.tblSammler_DataDefault))
+                oValues.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter))
                 With txtBeobachter
-                    .Type = FilterTextBox.eType.Combo
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.tblSammler_DataDefault),
-                                    _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.tblSammler_DataDefault),
-                                        _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.tblSammler_DataDefault), oValues)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Beobachter),
+                                    _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter),
+                                        _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter), oValues)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtBeobachter.DataTable, clsComboBoxDatasets.eComboDatasetTyp.tblSammler_DataDefault)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtBeobachter.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beobachter)
             End If
 
-            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBeobachter.DataTable, clsComboBoxDatasets.eComboDatasetTyp.tblSammler_DataDefault, sValue) = False Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtBeobachter.DataTable, clsComboBoxDatasets.eComboDatasetTyp.tblSammler_DataDefault, sValue)
+            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBeobachter.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beobachter, sValue) = False Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtBeobachter.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beobachter, sValue)
             End If
 
             If txtBeobachter.MustRefresh = True Then txtBeobachter.Refresh()
@@ -589,23 +589,23 @@ Public Class Zusatzmodule_Daten_Gewoelle
         If Control Is txtBestimmer Then
             If sValue.Trim = "" Then sValue = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Guid.Empty.ToString)
 
-            If txtBestimmer.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.tblSammler_DataDefault) = False Then
+            If txtBestimmer.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Beobachter) = False Then
                 oValues.Clear()
-                oValues.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.tblSammler_DataDefault))
+                oValues.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter))
                 With txtBestimmer
-                    .Type = FilterTextBox.eType.Combo
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.tblSammler_DataDefault),
-                                    _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.tblSammler_DataDefault),
-                                        _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.tblSammler_DataDefault), oValues)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Beobachter),
+                                    _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter),
+                                        _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter), oValues)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtBestimmer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.tblSammler_DataDefault)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtBestimmer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beobachter)
             End If
 
-            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBestimmer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.tblSammler_DataDefault, sValue) = False Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtBestimmer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.tblSammler_DataDefault, sValue)
+            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBestimmer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beobachter, sValue) = False Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtBestimmer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beobachter, sValue)
             End If
 
             If txtBestimmer.MustRefresh = True Then txtBestimmer.Refresh()
@@ -615,23 +615,23 @@ Public Class Zusatzmodule_Daten_Gewoelle
         If Control Is txtSammlung Then
             If sValue.Trim = "" Then sValue = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Guid.Empty.ToString)
 
-            If txtSammlung.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.tblSammlung_Stamm) = False Then
+            If txtSammlung.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Sammlung) = False Then
                 oValues.Clear()
-                oValues.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.tblSammlung_Stamm))
+                oValues.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Sammlung))
                 With txtSammlung
-                    .Type = FilterTextBox.eType.Combo
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.tblSammlung_Stamm),
-                                    _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.tblSammlung_Stamm),
-                                        _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.tblSammlung_Stamm), oValues)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Sammlung),
+                                    _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Sammlung),
+                                        _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Sammlung), oValues)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtSammlung.DataTable, clsComboBoxDatasets.eComboDatasetTyp.tblSammlung_Stamm)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtSammlung.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Sammlung)
             End If
 
-            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtSammlung.DataTable, clsComboBoxDatasets.eComboDatasetTyp.tblSammlung_Stamm, sValue) = False Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtSammlung.DataTable, clsComboBoxDatasets.eComboDatasetTyp.tblSammlung_Stamm, sValue)
+            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtSammlung.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Sammlung, sValue) = False Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtSammlung.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Sammlung, sValue)
             End If
 
             If txtSammlung.MustRefresh = True Then txtSammlung.Refresh()
@@ -641,24 +641,24 @@ Public Class Zusatzmodule_Daten_Gewoelle
         If Control Is txtHerkunft Then
             If sValue.Trim = "" Then sValue = BaseClasses.clsGlobalFunctions.FormatGUID_Std(Guid.Empty.ToString)
 
-            ' Herkunft uses tblSammler_Stamm, not the DataDefault set of the collector fields.
-            If txtHerkunft.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.tblSammler_Stamm) = False Then
+            ' Herkunft uses the Herkunft set, not the Beobachter set of the collector fields.
+            If txtHerkunft.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Herkunft) = False Then
                 oValues.Clear()
-                oValues.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.tblSammler_Stamm))
+                oValues.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Herkunft))
                 With txtHerkunft
-                    .Type = FilterTextBox.eType.Combo
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.tblSammler_Stamm),
-                                    _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.tblSammler_Stamm),
-                                        _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.tblSammler_Stamm), oValues)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Herkunft),
+                                    _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Herkunft),
+                                        _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Herkunft), oValues)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtHerkunft.DataTable, clsComboBoxDatasets.eComboDatasetTyp.tblSammler_Stamm)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtHerkunft.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Herkunft)
             End If
 
-            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtHerkunft.DataTable, clsComboBoxDatasets.eComboDatasetTyp.tblSammler_Stamm, sValue) = False Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtHerkunft.DataTable, clsComboBoxDatasets.eComboDatasetTyp.tblSammler_Stamm, sValue)
+            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtHerkunft.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Herkunft, sValue) = False Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtHerkunft.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Herkunft, sValue)
             End If
 
             If txtHerkunft.MustRefresh = True Then txtHerkunft.Refresh()
@@ -674,21 +674,21 @@ Public Class Zusatzmodule_Daten_Gewoelle
                 oValues.Clear()
                 oValues.Add(sDisplayMember)
                 With txtBeutegreifer
-                    .Type = FilterTextBox.eType.Combo
+                    .Type = FilterTextBox.eType.DropDownList
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Arten_User_Synonym), sDisplayMember, _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Arten_User_Synonym), oValues)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Beutegreifer), sDisplayMember, _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Beutegreifer), oValues)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
                 oValues.Clear()
                 oValues.Add(sDisplayMember)
                 txtBeutegreifer.VisibleColumns = oValues
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtBeutegreifer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Arten_User_Synonym)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtBeutegreifer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beutegreifer)
             End If
             If txtBeutegreifer.DisplayMember <> sDisplayMember Then txtBeutegreifer.DisplayMember = sDisplayMember
 
-            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBeutegreifer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Arten_User_Synonym, sValue) = False Then
-                _App.NetObjects.ComboBoxDatasets.AddValue(txtBeutegreifer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Arten_User_Synonym, sValue)
+            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBeutegreifer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beutegreifer, sValue) = False Then
+                _App.NetObjects.ComboBoxDatasets.AddValue(txtBeutegreifer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beutegreifer, sValue)
             End If
             With txtBeutegreifer
                 If .MustRefresh = True Then .Refresh()

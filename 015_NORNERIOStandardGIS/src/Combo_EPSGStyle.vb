@@ -167,7 +167,7 @@ Public Class Combo_EPSGStyle
                 ' Returns Unbekannt when the value is not numeric, when the lookup gives code 0 or
                 ' when any step throws.
                 If IsNumeric(val) Then
-                    obj = New clsCoordinateSystem(val)
+                    obj = New clsCoordinateSystem(CInt(val))
                     If obj.EPSG Then Return obj.EPSG
 
                 End If
@@ -197,7 +197,7 @@ Public Class Combo_EPSGStyle
                 Dim val As String = Me.cboEPSG.Value
 
                 If IsNumeric(val) Then
-                    sys = New clsCoordinateSystem(val)
+                    sys = New clsCoordinateSystem(CInt(val))
                     ' Nothing is returned whenever no valid system is selected.
                     If sys.EPSG Then Return sys.PROJ4String
                 End If

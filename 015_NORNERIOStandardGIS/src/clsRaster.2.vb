@@ -23,6 +23,30 @@ Partial Public Class clsRaster
     End Sub
 
     ''' <summary>
+    ''' Builds a known grid: the TK25 sheets of Germany (those clsData names, in rows 9 to 88 and
+    ''' columns 1 to 59), or the LAEA 10 km cells within the bounds (in metres, 0 = no limit).
+    ''' Other types give an empty grid.
+    ''' </summary>
+    Public Sub New(RasterType As eRasterType, MinX As Integer, MaxX As Integer, MinY As Integer, MaxY As Integer)
+        Select Case RasterType
+            Case eRasterType.Germany_TK_25
+                Dim Names As New clsData
+                Dim Sheets As New List(Of Integer)
+                For Row As Integer = 9 To 88
+                    For Col As Integer = 1 To 59
+                        If Names.GetTK25Name(Row * 100 + Col) <> "" Then Sheets.Add(Row * 100 + Col)
+                    Next
+                Next
+                InitTK25Raster(Sheets.ToArray)
+            Case eRasterType.Germany_ETRS_LAEA_10_WGS84
+                InitLAEA10_WGS84(MinX, MaxX, MinY, MaxY)
+            Case Else
+                _RasterXMLFile = ""
+                InitRasterXMLFile()
+        End Select
+    End Sub
+
+    ''' <summary>
     ''' Loads the 10 km cells from clsDataLAEA10. A bound of 0 means no limit on that side. Each
     ''' item is split at '#' into name, value and geometry text.
     ''' </summary>
@@ -435,7 +459,7 @@ Partial Public Class clsRaster
         myGeoY0 = 55.1
 
         If _TK25Name Is Nothing Then
-            _TK25Name = New NORNERIO.Standard.DATA.clsDataTK25
+            _TK25Name = New clsData
         End If
 
         _RasterItem = New clsRasterItem
@@ -443,7 +467,7 @@ Partial Public Class clsRaster
         With _RasterItem
 
             .PROJ4 = clsKonstanten.Proj4_TK25
-            .Name = _TK25Name.GetName(TK25)
+            .Name = _TK25Name.GetTK25Name(TK25)
             .RasterSystemGUID = "C68DBA3A-5072-4818-82C0-570591084306"
             .RasterSystemName = "TK 25 Deutschland"
             .Value = TK25.ToString

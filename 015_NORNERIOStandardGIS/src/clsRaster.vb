@@ -10,7 +10,7 @@ Partial Public Class clsRaster
     Private _RasterFeaturesName As String = ""
     Private _RasterFeaturesGUID As String = ""
 
-    Private _TK25Name As NORNERIO.Standard.DATA.clsDataTK25 = Nothing
+    Private _TK25Name As clsData = Nothing
 
     ''' <summary>
     ''' Konstruktor der Klasse

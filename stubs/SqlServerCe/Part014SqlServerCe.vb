@@ -340,12 +340,12 @@ Namespace System.Data.SqlServerCe
             Next
             Return c
         End Function
-        ''' <summary>SQL Server Compact dialect the callers send that SQLite lacks: TOP (n) and INFORMATION_SCHEMA.TABLES.</summary>
+        ''' <summary>SQL Server Compact dialect the callers send that SQLite lacks: TOP (n), INFORMATION_SCHEMA.TABLES and uniqueidentifier literals.</summary>
         Friend Shared Function Translate(sql As String) As String
             Dim s As String = Text.RegularExpressions.Regex.Replace(If(sql, "").Trim().TrimEnd(";"c), "INFORMATION_SCHEMA\.TABLES", "(SELECT name AS TABLE_NAME, 'TABLE' AS TABLE_TYPE FROM sqlite_master WHERE type='table')", Text.RegularExpressions.RegexOptions.IgnoreCase)
             Dim m As Text.RegularExpressions.Match = Text.RegularExpressions.Regex.Match(s, "^SELECT\s+TOP\s*\(?\s*(\d+)\s*\)?\s+", Text.RegularExpressions.RegexOptions.IgnoreCase)
             If m.Success Then s = "SELECT " & s.Substring(m.Length) & " LIMIT " & m.Groups(1).Value
-            Return s
+            Return GuidLiterals(s)
         End Function
         Protected Overrides Function ExecuteDbDataReader(behavior As CommandBehavior) As DbDataReader
             Return Build().ExecuteReader(behavior)

@@ -14,7 +14,7 @@ Namespace Syncfusion.Drawing
     End Enum
 
     ''' <summary>A fill: one colour, or a gradient of two of which the first is used here.</summary>
-    Public Class BrushInfo
+    Partial Public Class BrushInfo
         Public Sub New(color As Color)
             BackColor = color
         End Sub

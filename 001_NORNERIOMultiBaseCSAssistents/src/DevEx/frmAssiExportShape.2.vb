@@ -77,15 +77,15 @@ Partial Public Class frmAssiExportShape
             Return CType(cboEPSG.EPSG, clsCoordinateSystems.eKnownEPSGSystems)
         End Get
     End Property
-    Public Readonly Property Raster As clsFunctions.eRasterType
+    Public Readonly Property Raster As eRasterType
         Get
             ' Only the Shape_Raster type reads the grid combo. Every other type always reports
             ' TK25.
             Select Case Type
                 Case eExportAssiType.Shape_Raster
-                    Return CType(CInt(cboRaster_Raster.Value), clsFunctions.eRasterType)
+                    Return CType(CInt(cboRaster_Raster.Value), eRasterType)
             End Select
-            Return clsFunctions.eRasterType.TK25
+            Return eRasterType.Germany_TK_25
 
         End Get
     End Property
@@ -101,7 +101,7 @@ Partial Public Class frmAssiExportShape
                 Case eExportAssiType.GeoPackage_Beobachtungen
                     Return CType(CInt(cboRasterGenauigkeit_Beobachtungen.Value), clsEnums.eToleranz)
                 Case Else
-                    Return eToleranz.TK25_Element_xyz
+                    Return eToleranz.Raster_MTB
             End Select
         End Get
     End Property
@@ -368,11 +368,11 @@ Partial Public Class frmAssiExportShape
         With txtBatBase_Exportmodus
             .Clear()
 
-            .AddItem(eExportModus_Shape_BatBase.Flug_PL, "Flugstrecke (Polylinie)", , Nothing)
-            .AddItem(eExportModus_Shape_BatBase.Flug_SingleLines, "Flugstrecke (Einzellinien)", , Nothing)
-            .AddItem(eExportModus_Shape_BatBase.Flug_All, "Flugstrecken (Beringung - Wiederfund)", , Nothing)
+            .AddItem(eExportModus_Shape_BatBase.Flugstrecke_Polyline, "Flugstrecke (Polylinie)", , Nothing)
+            .AddItem(eExportModus_Shape_BatBase.Flugstrecke_Single_Lines, "Flugstrecke (Einzellinien)", , Nothing)
+            .AddItem(eExportModus_Shape_BatBase.Flugstrecken_Beringung_Wiederfund, "Flugstrecken (Beringung - Wiederfund)", , Nothing)
             .AddItem(eExportModus_Shape_BatBase.Beringung_Totfunde, "Beringungen und Wiederfunde", , Nothing)
-            .AddItem(eExportModus_Shape_BatBase.OrtstransponiertPunkt, "Beringungsorte (Transponiert)", , Nothing)
+            .AddItem(eExportModus_Shape_BatBase.Orte_Transponiert, "Beringungsorte (Transponiert)", , Nothing)
         End With
 
         ' The place-type combo gets its data table only on first use. If one is already attached,
@@ -420,38 +420,38 @@ Partial Public Class frmAssiExportShape
         With cboRaster_Raster
             .IsSorted = False
             .Clear()
-            .AddItem(eRasterType.TK25, "TK 25", , Nothing)
-            .AddItem(eRasterType.LAEA10, "LAEA 10", , Nothing)
-            .AddItem(eRasterType.LAEA1, "LAEA 1", , Nothing)
+            .AddItem(eRasterType.Germany_TK_25, "TK 25", , Nothing)
+            .AddItem(eRasterType.Germany_ETRS_LAEA_10, "LAEA 10", , Nothing)
+            .AddItem(eRasterType.Germany_ETRS_LAEA_1, "LAEA 1", , Nothing)
 
         End With
         With cboRasterGenauigkeit_Raster
             .IsSorted = False
             .Clear()
-            .AddItem(eToleranz.Radius_256, "Raster 256-tel Quadrant", , Nothing)
-            .AddItem(eToleranz.Radius_64, "Raster 64-tel Quadrant", , Nothing)
-            .AddItem(eToleranz.Radius_16, "Raster 16-tel Quadrant", , Nothing)
-            .AddItem(eToleranz.Radius_4, "Raster 4-tel Quadrant", , Nothing)
-            .AddItem(eToleranz.Radius_2, "Raster Quadrant", , Nothing)
-            .AddItem(eToleranz.TK25_Element_xyz, "Raster-Element (MTB)", , Nothing)
+            .AddItem(eToleranz.genau_100_bis_500_m, "Raster 256-tel Quadrant", , Nothing)
+            .AddItem(eToleranz.genau_500_bis_1000_m, "Raster 64-tel Quadrant", , Nothing)
+            .AddItem(eToleranz.Raster_16tel_Quadrant, "Raster 16-tel Quadrant", , Nothing)
+            .AddItem(eToleranz.Raster_4tel_Quadrant, "Raster 4-tel Quadrant", , Nothing)
+            .AddItem(eToleranz.Raster_Quadrant, "Raster Quadrant", , Nothing)
+            .AddItem(eToleranz.Raster_MTB, "Raster-Element (MTB)", , Nothing)
         End With
         With cboRasterGenauigkeit_Beobachtungen
             .IsSorted = False
             .Clear()
             .AddItem(eToleranz.Genau, "genaue Koordinaten (keine Rasterausgabe)", , Nothing)
-            .AddItem(eToleranz.Radius_256, "Raster 256-tel Quadrant", , Nothing)
-            .AddItem(eToleranz.Radius_64, "Raster 64-tel Quadrant", , Nothing)
-            .AddItem(eToleranz.Radius_16, "Raster 16-tel Quadrant", , Nothing)
-            .AddItem(eToleranz.Radius_4, "Raster 4-tel Quadrant", , Nothing)
-            .AddItem(eToleranz.Radius_2, "Raster Quadrant", , Nothing)
-            .AddItem(eToleranz.TK25_Element_xyz, "Raster-Element (MTB)", , Nothing)
+            .AddItem(eToleranz.genau_100_bis_500_m, "Raster 256-tel Quadrant", , Nothing)
+            .AddItem(eToleranz.genau_500_bis_1000_m, "Raster 64-tel Quadrant", , Nothing)
+            .AddItem(eToleranz.Raster_16tel_Quadrant, "Raster 16-tel Quadrant", , Nothing)
+            .AddItem(eToleranz.Raster_4tel_Quadrant, "Raster 4-tel Quadrant", , Nothing)
+            .AddItem(eToleranz.Raster_Quadrant, "Raster Quadrant", , Nothing)
+            .AddItem(eToleranz.Raster_MTB, "Raster-Element (MTB)", , Nothing)
 
         End With
         With cboRasterModus_Raster
             .IsSorted = False
             .Clear()
-            .AddItem(eRasterModus.With_EmptyElements, "Raster-Polygon, mit leeren Elementen", , Nothing)
-            .AddItem(eRasterModus.Without_EmptyElements, "Raster-Polygon, ohne leere Elemente", , Nothing)
+            .AddItem(eRasterModus.PolygonWithEmptyItems, "Raster-Polygon, mit leeren Elementen", , Nothing)
+            .AddItem(eRasterModus.PolygonWithoutEmptyItems, "Raster-Polygon, ohne leere Elemente", , Nothing)
             ' Items 3 and 4 are plain integers beside the named eRasterModus members. RasterModus
             ' casts Value straight to eRasterModus, so the two point modes come out as 3 and 4.
             .AddItem(3, "Raster-Zentralpunkt, mit leeren Elementen", , Nothing)
@@ -504,8 +504,8 @@ Partial Public Class frmAssiExportShape
             chkExportBehoerdenintern.Checked = CBool(.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "ExportBehoerdenintern", False))
             chkUseHerausgabe.Checked = CBool(.Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "UseHerausgabe", True))
 
-            cboRaster_Raster.Value = .Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "Raster", eRasterType.TK25)
-            cboRasterGenauigkeit_Raster.Value = .Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "RasterGenauigkeit", eToleranz.TK25_Element_xyz)
+            cboRaster_Raster.Value = .Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "Raster", eRasterType.Germany_TK_25)
+            cboRasterGenauigkeit_Raster.Value = .Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "RasterGenauigkeit", eToleranz.Raster_MTB)
             ' A default of 3 selects "Raster-Zentralpunkt, mit leeren Elementen" when no value is
             ' saved.
             cboRasterModus_Raster.Value = .Get34uFormSetting(_App.Version.AppTitle, cRegistryName, "RasterModus", 3)

@@ -180,13 +180,13 @@ Partial Public Class frmAssiExportShape
             For Each NodeValue As String In Split(FieldsUserField, "##")
                 NodeValue = NodeValue.Replace("#", "").Trim
                 If NodeValue = "" Then Continue For
-                CleanedFields = NodeValue.Split("|"c, StringSplitOptions.None)
+                CleanedFields = NodeValue.Split(New Char() {"|"c}, StringSplitOptions.None)
                 If CleanedFields.Length < 2 Then Continue For
                 If DataColumns.ContainsKey(CleanedFields(0).Trim) Then Continue For
                 DataColumns.Add(CleanedFields(0).Trim, CleanedFields(1).Trim)
             Next
             For i As Integer = 0 To _Fields.Count - 1
-                If DataColumns.ContainsKey(_Fields(i).Key) Then _Fields(i).UserShapeFieldName = DataColumns(_Fields(i).Key)
+                If DataColumns.ContainsKey(_Fields.Item(i).Key) Then _Fields.Item(i).UserShapeFieldName = DataColumns(_Fields.Item(i).Key)
             Next
             ' This runs after all user names are assigned and before the tree reads the target
             ' names below.
@@ -197,14 +197,14 @@ Partial Public Class frmAssiExportShape
             With Me.TreeListView
                 .BeginUpdate()
                 For i As Integer = 0 To _Fields.Count - 1
-                    If _Fields(i).IsStandardField = False Then
-                        If Groups.ContainsKey(_Fields(i).DataSourceType) = False Then Groups.Add(_Fields(i).DataSourceType, New List(Of clsShapeField))
-                        Groups(_Fields(i).DataSourceType).Add(_Fields(i))
+                    If _Fields.Item(i).IsStandardField = False Then
+                        If Groups.ContainsKey(_Fields.Item(i).DataSourceType) = False Then Groups.Add(_Fields.Item(i).DataSourceType, New List(Of clsShapeField))
+                        Groups(_Fields.Item(i).DataSourceType).Add(_Fields.Item(i))
                     Else
                         ' Standard fields are not placed in the tree, only listed as text. Two
                         ' standard fields with the same caption make SortedList.Add throw, which
                         ' ends in the wrapping exception below.
-                        StandardFields.Add(_Fields(i).FieldCaption, _Fields(i).FieldCaption)
+                        StandardFields.Add(_Fields.Item(i).FieldCaption, _Fields.Item(i).FieldCaption)
                     End If
                 Next
 
@@ -273,21 +273,21 @@ Partial Public Class frmAssiExportShape
         Return New clsShapeField.eDataSourceType() _
             {
                 clsShapeField.eDataSourceType.Favoriten,
-                clsShapeField.eDataSourceType.Beobachtung,
-                clsShapeField.eDataSourceType.BeobachtungWeitereAnzahlen,
+                clsShapeField.eDataSourceType.Daten,
+                clsShapeField.eDataSourceType.Anzahlen,
                 clsShapeField.eDataSourceType.Monitoringdaten,
-                clsShapeField.eDataSourceType.Aufnahmedaten,
-                clsShapeField.eDataSourceType.Aufnahmedetails,
-                clsShapeField.eDataSourceType.BatDetails,
-                clsShapeField.eDataSourceType.BirdDetails,
+                clsShapeField.eDataSourceType.AufnahmeDaten,
+                clsShapeField.eDataSourceType.AufnahmeDetails,
+                clsShapeField.eDataSourceType.BatBase,
+                clsShapeField.eDataSourceType.BirdBase,
                 clsShapeField.eDataSourceType.Wetterdaten,
                 clsShapeField.eDataSourceType.Zusatzfelder,
-                clsShapeField.eDataSourceType.Art,
-                clsShapeField.eDataSourceType.Artdeteils,
-                clsShapeField.eDataSourceType.Orte,
-                clsShapeField.eDataSourceType.OrteZusatzfelder,
-                clsShapeField.eDataSourceType.ExternalShapefelder,
-                clsShapeField.eDataSourceType.weitereDaten
+                clsShapeField.eDataSourceType.Arten,
+                clsShapeField.eDataSourceType.ArtenDetails,
+                clsShapeField.eDataSourceType.OrtsDaten,
+                clsShapeField.eDataSourceType.OrtsDetails,
+                clsShapeField.eDataSourceType.ShapeData,
+                clsShapeField.eDataSourceType.OtherData
             }
     End Function
 
@@ -295,33 +295,33 @@ Partial Public Class frmAssiExportShape
         Select Case Gruppe
             Case clsShapeField.eDataSourceType.Favoriten
                 Return "Favoriten"
-            Case clsShapeField.eDataSourceType.Art
+            Case clsShapeField.eDataSourceType.Arten
                 Return "Art"
-            Case clsShapeField.eDataSourceType.Beobachtung
+            Case clsShapeField.eDataSourceType.Daten
                 Return "Beobachtung"
-            Case clsShapeField.eDataSourceType.BeobachtungWeitereAnzahlen
+            Case clsShapeField.eDataSourceType.Anzahlen
                 Return "weitere Anzahlfelder"
             Case clsShapeField.eDataSourceType.Zusatzfelder
                 Return "Zusatzfelder"
             Case clsShapeField.eDataSourceType.Monitoringdaten
                 Return "Monitoringdaten"
-            Case clsShapeField.eDataSourceType.Aufnahmedaten
+            Case clsShapeField.eDataSourceType.AufnahmeDaten
                 Return "Aufnahmedaten"
-            Case clsShapeField.eDataSourceType.Aufnahmedetails
+            Case clsShapeField.eDataSourceType.AufnahmeDetails
                 Return "Aufnahmedetails"
-            Case clsShapeField.eDataSourceType.Orte
+            Case clsShapeField.eDataSourceType.OrtsDaten
                 Return "Orte"
-            Case clsShapeField.eDataSourceType.OrteZusatzfelder
+            Case clsShapeField.eDataSourceType.OrtsDetails
                 Return "Ortsdetails"
-            Case clsShapeField.eDataSourceType.Artdeteils
+            Case clsShapeField.eDataSourceType.ArtenDetails
                 Return "Artendetails"
-            Case clsShapeField.eDataSourceType.weitereDaten
+            Case clsShapeField.eDataSourceType.OtherData
                 Return "weitere Daten"
-            Case clsShapeField.eDataSourceType.ExternalShapefelder
+            Case clsShapeField.eDataSourceType.ShapeData
                 Return "Shape-Daten"
-            Case clsShapeField.eDataSourceType.BatDetails
+            Case clsShapeField.eDataSourceType.BatBase
                 Return "BatBase"
-            Case clsShapeField.eDataSourceType.BirdDetails
+            Case clsShapeField.eDataSourceType.BirdBase
                 Return "BirdBase"
             Case clsShapeField.eDataSourceType.Wetterdaten
                 Return "Wetterdaten"
@@ -402,19 +402,19 @@ Partial Public Class frmAssiExportShape
         Dim AnzahlFelder As Integer = 0
         Dim Kombinationen As Integer = 0
         For j As Integer = 0 To _Fields.Count - 1
-            If _Fields(j).IsStandardField Then AnzahlFelder += 1
+            If _Fields.Item(j).IsStandardField Then AnzahlFelder += 1
         Next
         ' Only two levels are walked: the group nodes and their direct field nodes.
         For Each oGroupNode As DevExpress.XtraTreeList.Nodes.TreeListNode In Me.TreeListView.Nodes
             For Each oGroupFieldNode As DevExpress.XtraTreeList.Nodes.TreeListNode In oGroupNode.Nodes
-                Dim oField As clsShapeField = _Fields(CStr(oGroupFieldNode.Tag))
+                Dim oField As clsShapeField = _Fields.Item(CStr(oGroupFieldNode.Tag))
                 ' A tag whose key is no longer in the field list is ignored.
                 If oField Is Nothing Then Continue For
                 If Not oField.IsStandardField = True And oGroupFieldNode.Checked = False Then Continue For
                 Select Case Me.Type
                     Case eExportAssiType.Shape_Transponierte_Orte
                         Select Case oField.DataSourceType
-                            Case clsShapeField.eDataSourceType.Beobachtung, clsShapeField.eDataSourceType.Art, clsShapeField.eDataSourceType.Zusatzfelder
+                            Case clsShapeField.eDataSourceType.Daten, clsShapeField.eDataSourceType.Arten, clsShapeField.eDataSourceType.Zusatzfelder
                                 Kombinationen += 1
                             Case Else
                                 AnzahlFelder += 1

@@ -30,8 +30,8 @@ Partial Public Class frmAssiExportShape
     ''' with the dialog still open.
     ''' </summary>
     Private Sub WizardControlPage1_FinishClick(sender As Object, e As EventArgs) Handles WizardControl.Finish
-        Dim ExportFields As New Text.StringBuilder
-        Dim UserFieldnameFields As New Text.StringBuilder
+        Dim ExportFields As New System.Text.StringBuilder
+        Dim UserFieldnameFields As New System.Text.StringBuilder
         Dim Field As clsShapeField
 
         Try

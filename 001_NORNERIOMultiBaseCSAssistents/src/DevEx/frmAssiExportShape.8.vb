@@ -105,7 +105,7 @@ Partial Public Class frmAssiExportShape
         If _IsLoading = True Then Exit Sub
 
         ' Node.Tag is the key into _Fields; nodes without a matching field are ignored.
-        Dim AppField As BaseClasses.clsShapeField = _Fields(EditedNode.Tag)
+        Dim AppField As BaseClasses.clsShapeField = _Fields.Item(EditedNode.Tag)
         If AppField IsNot Nothing Then AppField.UserShapeFieldName = NewValue
 
         'add/update NewValue in AppProject
@@ -130,7 +130,7 @@ Partial Public Class frmAssiExportShape
         For Each FieldBlock As DevExpress.XtraTreeList.Nodes.TreeListNode In Me.TreeListView.Nodes
             For Each Node As DevExpress.XtraTreeList.Nodes.TreeListNode In FieldBlock.Nodes
 
-                AppField = _Fields(Node.Tag)
+                AppField = _Fields.Item(Node.Tag)
 
                 If AppField IsNot Nothing Then
                     Node.SetValue(_colZiel, Zielfeldname(AppField))

@@ -67,7 +67,7 @@ Partial Public Class frmAssiExportShape
 
     Friend WithEvents Page_Referenzsystem As DevExpress.XtraWizard.WizardPage
     Friend WithEvents lcReferenzsystem As LayoutControl
-    Friend WithEvents cboEPSG As Combo_EPSG
+    Friend WithEvents cboEPSG As NORNERIO.Standard.GIS.Controls.DevEx.Combo_EPSG
     Friend WithEvents rootReferenzsystem As LayoutControlGroup
     Friend WithEvents grpReferenzsystem As LayoutControlGroup
     Friend WithEvents itemEPSG As LayoutControlItem

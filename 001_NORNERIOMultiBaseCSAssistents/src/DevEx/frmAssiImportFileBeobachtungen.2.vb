@@ -51,18 +51,18 @@ Partial Public Class frmAssiImportFileBeobachtungen
         End Get
     End Property
 
-    Private ReadOnly Property SearchArt As frmSearchArt
+    Private ReadOnly Property SearchArt As UserControls.DevEx.frmSearchArt
         Get
             If _SearchArt Is Nothing Then
                 If Not Application.Objects.Exists(clsApplication_Objects.eObjects.SearchArt) Then
-                    _SearchArt = New frmSearchArt(Application)
+                    _SearchArt = New UserControls.DevEx.frmSearchArt(Application)
                     Application.Objects.AddObject(clsApplication_Objects.eObjects.SearchArt, _SearchArt)
                 End If
                 ' Both branches read the instance back from Application.Objects, so a search form
                 ' that another caller already registered is reused. The settings below are then
                 ' applied the first time this wizard asks for it. Later changes made elsewhere are
                 ' not re-applied, because _SearchArt stays cached.
-                _SearchArt = CType(Application.Objects.GetObject(clsApplication_Objects.eObjects.SearchArt), frmSearchArt)
+                _SearchArt = CType(Application.Objects.GetObject(clsApplication_Objects.eObjects.SearchArt), UserControls.DevEx.frmSearchArt)
                 With _SearchArt
                     .UseFilterArtentyp = False
                     .CanSearchChilds = False
@@ -303,11 +303,11 @@ Partial Public Class frmAssiImportFileBeobachtungen
 
     Public ReadOnly Property CreateOrtszuordnung As eCreateOrtszuordnung
         Get
-            ' Referenz wins over Basisort if both are checked. Fundort is the fallback when
+            ' Zuordnen wins over Basisort if both are checked. Keine is the fallback when
             ' neither option is checked.
-            If optOrtszuordnung_Referenz.Checked Then Return eCreateOrtszuordnung.Referenz
+            If optOrtszuordnung_Referenz.Checked Then Return eCreateOrtszuordnung.Zuordnen
             If optOrtszuordnung_Basisort.Checked Then Return eCreateOrtszuordnung.Basisort
-            Return eCreateOrtszuordnung.Fundort
+            Return eCreateOrtszuordnung.Keine
         End Get
     End Property
 
@@ -335,7 +335,7 @@ Partial Public Class frmAssiImportFileBeobachtungen
 
 #Region " InitForm "
 
-    Private WithEvents _ProgressSenke As clsProgress_ReportsIn = Nothing
+    Private WithEvents _ProgressSenke As NORNERIO.Standard.Components.Forms.DevEx.clsProgressSinkDialog = Nothing
 
     Private Sub InitForm()
         ' Marks the first placeholder item that actually gets added, so only that one starts a new
@@ -381,7 +381,7 @@ Partial Public Class frmAssiImportFileBeobachtungen
 
         ' BaseWebFX lists only spreadsheet formats. Shapefile and Access are named only for the
         ' other app types.
-        If Application.Version.AppType = gAppType.BaseWebFX Then
+        If Application.Version.AppType = clsEnums.eAppType.BaseWebFX Then
             Page_File.DescriptionText = "Wählen Sie eine Quelldatei für Ihren Import aus." & vbNewLine &
                 "Sie können Dateien vom Typ *.xlsx oder *.ods verwenden."
         Else

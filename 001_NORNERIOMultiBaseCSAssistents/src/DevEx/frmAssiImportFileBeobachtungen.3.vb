@@ -119,10 +119,10 @@ Namespace DevEx
                     ' nix
 
                 Case Page_Fundort.Name
-                    ' Only the Original and Custom modes need a place field, and either the name
+                    ' Only the Zuordnen mode needs a place field, and either the name
                     ' or the GUID field is sufficient. Any other mode passes without a check.
                     Select Case CreateOrtszuordnung
-                        Case clsEnums.eCreateOrtszuordnung.Original, clsEnums.eCreateOrtszuordnung.Custom
+                        Case clsEnums.eCreateOrtszuordnung.Zuordnen
                             If FieldName_Ortsbezeichnung.Trim() = "" AndAlso
                                FieldName_GUID_Ort.Trim() = "" Then
                                 clsTaskDialog.ZeigeMeldung(Nothing, "Keine Ortszuordnung möglich", "Um eine Ortszuordnung herstellen zu können, muss dem Zielfeld «Ortsbezeichnung» oder dem Zielfeld «GUID_Ort» ein Feld aus der Importdatei zugewiesen werden.", Application.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
@@ -148,7 +148,7 @@ Namespace DevEx
                     For Each KVP As KeyValuePair(Of String, clsImportTargetField) In FieldMapping
                         ' User-defined targets are left out of the duplicate check, so several
                         ' import fields may feed the same one.
-                        If KVP.Value.FieldType = clsEnums.eImportTargetFieldType.UserDefinedFieldMapping Then Continue For
+                        If KVP.Value.FieldType = clsEnums.eImportTargetFieldType.Zusatz_UserField Then Continue For
 
                         ' Duplicates are found by target key. The target's name is added once for
                         ' each extra assignment, so a target assigned three times is listed twice.
@@ -209,9 +209,8 @@ Namespace DevEx
                         Select Case KVP.Value.FieldType
                             ' Only German names, scientific names and reproduction values need a
                             ' value mapping.
-                            Case clsEnums.eImportTargetFieldType.FieldMapping_Art_Deutsch,
-                                 clsEnums.eImportTargetFieldType.FieldMapping_Art_Wissenschaftlich,
-                                 clsEnums.eImportTargetFieldType.FieldMapping_Reproduktion
+                            Case clsEnums.eImportTargetFieldType.Extended_Art,
+                                 clsEnums.eImportTargetFieldType.Data_With_Reference_ID
                                 ' Relevante Zielfelder: OK
                             Case Else
                                 Continue For                    ' Andere Zielfelder werden gar nicht benötigt
@@ -269,7 +268,7 @@ Namespace DevEx
             With ofd
                 ' The Docs application accepts spreadsheets only. Geo-packages are offered only in
                 ' development builds.
-                If Application.Version.AppType = clsEnums.eApplicationType.Docs Then
+                If Application.Version.AppType = clsEnums.eAppType.Docs Then
                     .Filter = "Microsoft Excel-Dateien (*.xlsx)|*.xlsx|" +
                               "OpenDocument Spreadsheet (*.ods)|*.ods|" +
                               "Alle unterstützten Formate|*.xlsx;*.ods"
@@ -321,7 +320,7 @@ Namespace DevEx
             ' A file name typed into the dialog can bypass the filter, so the extension is checked
             ' again here. Rejected files are dropped without a message and are not remembered as
             ' the last file.
-            If Application.Version.AppType = clsEnums.eApplicationType.Docs Then
+            If Application.Version.AppType = clsEnums.eAppType.Docs Then
                 Select Case IO.Path.GetExtension(sLastFile).Trim().ToLower()
                     Case ".xlsx", ".ods"        ' OK
                     Case Else

@@ -307,13 +307,14 @@ Partial Public Class frmAssiImportFileBeobachtungen
 
     dvImportDaten = New DataView(_Import_DataTable)
 
-    ' Value lists are built only for Integer, Text, ArtBezeichnung and Decimal target fields.
+    ' Value lists are built only for the target fields that get a value mapping: yes/no, list,
+    ' user-field list and species fields.
     For Each Field As KeyValuePair(Of String, MultiBaseCS.BaseClasses.clsImportTargetField) In ImportTargetFields.List
       Select Case Field.Value.FieldType
-        Case MultiBaseCS.BaseClasses.clsEnums.eImportTargetFieldType.Integer
-        Case MultiBaseCS.BaseClasses.clsEnums.eImportTargetFieldType.Text
-        Case MultiBaseCS.BaseClasses.clsEnums.eImportTargetFieldType.ArtBezeichnung
-        Case MultiBaseCS.BaseClasses.clsEnums.eImportTargetFieldType.Decimal
+        Case MultiBaseCS.BaseClasses.clsEnums.eImportTargetFieldType.Data_Boolean
+        Case MultiBaseCS.BaseClasses.clsEnums.eImportTargetFieldType.Data_With_Reference_ID
+        Case MultiBaseCS.BaseClasses.clsEnums.eImportTargetFieldType.Extended_Art
+        Case MultiBaseCS.BaseClasses.clsEnums.eImportTargetFieldType.Zusatz_StandardField_With_Reference_ID
         Case Else
           Continue For
       End Select
@@ -386,7 +387,7 @@ Partial Public Class frmAssiImportFileBeobachtungen
   End Function
 
   ''' <summary>
-  ''' Returns the upper-cased source columns mapped to an ArtBezeichnung target field. The list is
+  ''' Returns the upper-cased source columns mapped to a species (Extended_Art) target field. The list is
   ''' empty when none is mapped.
   ''' </summary>
   Private Function ArtQuellfelder() As List(Of String)
@@ -394,7 +395,7 @@ Partial Public Class frmAssiImportFileBeobachtungen
     Dim Mapping As KeyValuePair(Of String, MultiBaseCS.BaseClasses.clsImportTargetField)
 
     For Each Field As KeyValuePair(Of String, MultiBaseCS.BaseClasses.clsImportTargetField) In ImportTargetFields.List
-      If Field.Value.FieldType <> MultiBaseCS.BaseClasses.clsEnums.eImportTargetFieldType.ArtBezeichnung Then Continue For
+      If Field.Value.FieldType <> MultiBaseCS.BaseClasses.clsEnums.eImportTargetFieldType.Extended_Art Then Continue For
 
       For Each Mapping In FieldMapping
         If Mapping.Value.Key.Trim.ToUpper = Field.Key.Trim.ToUpper Then xList.Add(Mapping.Key.Trim.ToUpper)

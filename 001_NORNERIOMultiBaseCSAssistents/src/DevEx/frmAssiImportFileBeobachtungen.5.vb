@@ -29,10 +29,10 @@ Namespace DevEx
 
             Dim Total As Integer = 0
             For Each KV As KeyValuePair(Of String, clsImportTargetField) In ImportTargetFields.List
-                If KV.Value.FieldType = eImportTargetFieldType.Bool OrElse
-                   KV.Value.FieldType = eImportTargetFieldType.RefList OrElse
-                   KV.Value.FieldType = eImportTargetFieldType.IDART OrElse
-                   KV.Value.FieldType = eImportTargetFieldType.ComboBox Then
+                If KV.Value.FieldType = eImportTargetFieldType.Data_Boolean OrElse
+                   KV.Value.FieldType = eImportTargetFieldType.Zusatz_StandardField_With_Reference_ID OrElse
+                   KV.Value.FieldType = eImportTargetFieldType.Extended_Art OrElse
+                   KV.Value.FieldType = eImportTargetFieldType.Data_With_Reference_ID Then
                     ' Fields without collected source values, or with none at all, need no
                     ' mapping.
                     If Not _DistinctValues.ContainsKey(KV.Key) Then
@@ -51,13 +51,13 @@ Namespace DevEx
             cboValueMapping.Clear()
 
             For Each KV As KeyValuePair(Of String, clsImportTargetField) In ImportTargetFields.List
-                If KV.Value.FieldType = eImportTargetFieldType.Bool OrElse
-                   KV.Value.FieldType = eImportTargetFieldType.RefList OrElse
-                   KV.Value.FieldType = eImportTargetFieldType.IDART OrElse
-                   KV.Value.FieldType = eImportTargetFieldType.ComboBox Then
+                If KV.Value.FieldType = eImportTargetFieldType.Data_Boolean OrElse
+                   KV.Value.FieldType = eImportTargetFieldType.Zusatz_StandardField_With_Reference_ID OrElse
+                   KV.Value.FieldType = eImportTargetFieldType.Extended_Art OrElse
+                   KV.Value.FieldType = eImportTargetFieldType.Data_With_Reference_ID Then
 
                     Select Case KV.Value.FieldType
-                        Case eImportTargetFieldType.IDART
+                        Case eImportTargetFieldType.Extended_Art
                             ' Cancelling is allowed only for species fields because the cancel
                             ' check below is made only for them.
                             ProgressTask.AllowCancel = True
@@ -75,17 +75,17 @@ Namespace DevEx
                             ImportTargetField = ImportTargetFields.ImportTargetField(KV.Key)
 
                             Select Case KV.Value.FieldType
-                                Case eImportTargetFieldType.IDART
-                                Case eImportTargetFieldType.Bool
-                                Case eImportTargetFieldType.ComboBox
-                                    aDataset = Application.NetObjects.ComboBoxDatasets.StdDataTable(ImportTargetField.ComboDatasetTyp, False, 0, clsEnums.eAddInType.None, "", "")
+                                Case eImportTargetFieldType.Extended_Art
+                                Case eImportTargetFieldType.Data_Boolean
+                                Case eImportTargetFieldType.Data_With_Reference_ID
+                                    aDataset = Application.NetObjects.ComboBoxDatasets.StdDataTable(ImportTargetField.ComboDatasetTyp, False, 0, clsEnums.eAddInType.Unbekannt, "", "")
                                     If aDataset Is Nothing Then
                                         ' Here the innermost loop is the field loop, so a field
                                         ' without a choice list is skipped entirely and never
                                         ' added to the selection box.
                                         Continue For
                                     End If
-                                Case eImportTargetFieldType.RefList
+                                Case eImportTargetFieldType.Zusatz_StandardField_With_Reference_ID
                                     DetailField = New clsDetailField(Application, ImportTargetField.ID_UF)
                                     aDataset = DetailField.RefListDataset(True).Tables(0)
                                     If aDataset Is Nothing Then
@@ -111,9 +111,9 @@ Namespace DevEx
                                     Continue For
                                 End If
 
-                                ProgressTask.AddLogText("Ermittle Mapping: " & KV.Value.Caption & ": " & strWert.Trim, eProgressLogType.Info)
+                                ProgressTask.AddLogText("Ermittle Mapping: " & KV.Value.Caption & ": " & strWert.Trim, eProgressLogType.eInfo)
 
-                                If KV.Value.FieldType = eImportTargetFieldType.IDART AndAlso ProgressTask.IsCancelRequested Then
+                                If KV.Value.FieldType = eImportTargetFieldType.Extended_Art AndAlso ProgressTask.IsCancelRequested Then
                                     ' This leaves only the value loop of the current species
                                     ' field. The remaining fields are still processed, and values
                                     ' not reached stay unmapped.
@@ -126,7 +126,7 @@ Namespace DevEx
 
                                 If Mapping.Trim <> "" Then
                                     Select Case KV.Value.FieldType
-                                        Case eImportTargetFieldType.Bool
+                                        Case eImportTargetFieldType.Data_Boolean
                                             ' A saved boolean mapping always applies. Only "1"
                                             ' means true, and any other saved text means false.
                                             Select Case Mapping.Trim
@@ -136,7 +136,7 @@ Namespace DevEx
                                                     ValueMapping.Add(KV.Key & "|" & strWert.Trim.ToUpper, "0")
                                             End Select
                                             Continue For
-                                        Case eImportTargetFieldType.IDART
+                                        Case eImportTargetFieldType.Extended_Art
                                             ' A saved species ID is used only if GetValidID_Art
                                             ' returns a value above zero. Otherwise automatic
                                             ' matching below runs.
@@ -147,7 +147,7 @@ Namespace DevEx
                                                     Continue For
                                                 End If
                                             End If
-                                        Case eImportTargetFieldType.ComboBox
+                                        Case eImportTargetFieldType.Data_With_Reference_ID
                                             If TD.IsNumber(Mapping.Trim) Then
                                                 ' The saved value must still exist in the choice
                                                 ' list. Otherwise automatic matching below takes
@@ -157,7 +157,7 @@ Namespace DevEx
                                                     Continue For
                                                 End If
                                             End If
-                                        Case eImportTargetFieldType.RefList
+                                        Case eImportTargetFieldType.Zusatz_StandardField_With_Reference_ID
                                             If TD.IsNumber(Mapping.Trim) Then
                                                 ExistsRef = False
                                                 For Each dRow As DataRow In aDataset.Rows
@@ -180,7 +180,7 @@ Namespace DevEx
                                 ' the saved one did not validate. A value that matches nothing
                                 ' here stays unmapped for the user to set in the grid.
                                 Select Case KV.Value.FieldType
-                                    Case eImportTargetFieldType.Bool
+                                    Case eImportTargetFieldType.Data_Boolean
                                         If Not ValueMapping.ContainsKey(KV.Key & "|" & strWert.Trim.ToUpper) Then
                                             Select Case strWert.Trim.ToLower
                                                 ' Any other text, including an empty value, maps to
@@ -191,7 +191,7 @@ Namespace DevEx
                                                     ValueMapping.Add(KV.Key & "|" & strWert.Trim.ToUpper, "0")
                                             End Select
                                         End If
-                                    Case eImportTargetFieldType.ComboBox
+                                    Case eImportTargetFieldType.Data_With_Reference_ID
                                         ValueMember = Application.NetObjects.ComboBoxDatasets.ValueMember(ImportTargetField.ComboDatasetTyp)
                                         aValueList = Application.NetObjects.Functions.GetValue(aDataset, ValueMember, strWert, Nothing, Nothing)
                                         ' As with reference lists, only an unambiguous match is
@@ -199,7 +199,7 @@ Namespace DevEx
                                         If aValueList.Count = 1 Then
                                             ValueMapping.Add(KV.Key & "|" & strWert.Trim.ToUpper, aValueList(0))
                                         End If
-                                    Case eImportTargetFieldType.RefList
+                                    Case eImportTargetFieldType.Zusatz_StandardField_With_Reference_ID
                                         aValueList = New List(Of String)
 
                                         If TD.IsNumber(strWert.Trim) Then
@@ -230,7 +230,7 @@ Namespace DevEx
                                         If aValueList.Count = 1 Then
                                             ValueMapping.Add(KV.Key & "|" & strWert.Trim.ToUpper, aValueList(0))
                                         End If
-                                    Case eImportTargetFieldType.IDART
+                                    Case eImportTargetFieldType.Extended_Art
                                         ' A numeric value is taken as a species ID. Text is looked
                                         ' up as a species name first, then as a category, which
                                         ' maps to that category's placeholder species.
@@ -241,7 +241,7 @@ Namespace DevEx
                                             End If
                                         Else
 
-                                            MappingID_ART = ArtLookup.FindID_Art(strWert.Trim, clsEnums.eKategorie.None, False)
+                                            MappingID_ART = ArtLookup.FindID_Art(strWert.Trim, clsEnums.eKategorie.Alle, False)
                                             If MappingID_ART > 0 Then
                                                 ValueMapping.Add(KV.Key & "|" & strWert.Trim.ToUpper, MappingID_ART.ToString)
                                             Else
@@ -293,20 +293,20 @@ Namespace DevEx
             ImportTargetField = ImportTargetFields.ImportTargetField(cboValueMapping.Value)
 
             Select Case ImportTargetField.FieldType
-                Case eImportTargetFieldType.Bool
-                    DataTable = Application.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp.Bool, False, 0, clsEnums.eAddInType.None, "", "")
-                    DisplayMember = Application.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp.Bool)
-                    ValueMember = Application.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp.Bool)
-                Case eImportTargetFieldType.ComboBox
-                    DataTable = Application.NetObjects.ComboBoxDatasets.StdDataTable(ImportTargetField.ComboDatasetTyp, False, 0, clsEnums.eAddInType.None, "", "")
+                Case eImportTargetFieldType.Data_Boolean
+                    DataTable = Application.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.JaNein, False, 0, clsEnums.eAddInType.Unbekannt, "", "")
+                    DisplayMember = Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.JaNein)
+                    ValueMember = Application.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.JaNein)
+                Case eImportTargetFieldType.Data_With_Reference_ID
+                    DataTable = Application.NetObjects.ComboBoxDatasets.StdDataTable(ImportTargetField.ComboDatasetTyp, False, 0, clsEnums.eAddInType.Unbekannt, "", "")
                     DisplayMember = Application.NetObjects.ComboBoxDatasets.DisplayMember(ImportTargetField.ComboDatasetTyp)
                     ValueMember = Application.NetObjects.ComboBoxDatasets.ValueMember(ImportTargetField.ComboDatasetTyp)
-                Case eImportTargetFieldType.RefList
+                Case eImportTargetFieldType.Zusatz_StandardField_With_Reference_ID
                     DetailField = New clsDetailField(Application, ImportTargetField.ID_UF)
                     DataTable = DetailField.RefListDataset(False).Tables(0)
                     DisplayMember = "Wert"
                     ValueMember = "ID"
-                Case eImportTargetFieldType.IDART
+                Case eImportTargetFieldType.Extended_Art
                     ' Species have no choice list. The grid stays read-only and mapping goes
                     ' through the species button with multi-select.
                     DataTable = Nothing
@@ -364,7 +364,7 @@ Namespace DevEx
             End With
 
             Select Case ImportTargetField.FieldType
-                Case eImportTargetFieldType.IDART
+                Case eImportTargetFieldType.Extended_Art
                     DataGrid_ValueMapping.MultiSelect = True
                     KnopfZeigen(cKnopfSetArtMapping, True)
                 Case Else

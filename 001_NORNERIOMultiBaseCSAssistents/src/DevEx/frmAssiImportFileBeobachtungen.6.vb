@@ -232,7 +232,7 @@ Partial Public Class frmAssiImportFileBeobachtungen
             If _AllFields.ContainsKey(tKVP.Value.FieldName.Trim.ToUpper) Then
                 '1. => 1:1
 
-                If tKVP.Value.FieldType = clsEnums.eImportTargetFieldType.UserField Then
+                If tKVP.Value.FieldType = clsEnums.eImportTargetFieldType.Zusatz_UserField Then
                     'Dabei handelt es sich um ein UserField, das auf dem Namen der Importtabelle basiert.
                     tKVP.Value.CaptionImportFile = _AllFields(tKVP.Value.FieldName.Trim.ToUpper)
                 End If
@@ -249,7 +249,7 @@ Partial Public Class frmAssiImportFileBeobachtungen
             If _AllFields.ContainsKey(tKVP.Value.Caption.Trim.ToUpper) Then
                 '2. => 1:1
 
-                If tKVP.Value.FieldType = clsEnums.eImportTargetFieldType.UserField Then
+                If tKVP.Value.FieldType = clsEnums.eImportTargetFieldType.Zusatz_UserField Then
                     'Dabei handelt es sich um ein UserField, das auf dem Namen der Importtabelle basiert.
                     tKVP.Value.CaptionImportFile = _AllFields(tKVP.Value.Caption.Trim.ToUpper)
                 End If
@@ -274,7 +274,7 @@ Partial Public Class frmAssiImportFileBeobachtungen
                 If _AllFields.ContainsKey(cWert.Trim.ToUpper) Then
                     '3. => 1:1
 
-                    If tKVP.Value.FieldType = clsEnums.eImportTargetFieldType.UserField Then
+                    If tKVP.Value.FieldType = clsEnums.eImportTargetFieldType.Zusatz_UserField Then
                         'Dabei handelt es sich um ein UserField, das auf dem Namen der Importtabelle basiert.
                         tKVP.Value.CaptionImportFile = _AllFields(cWert.Trim.ToUpper)
                     End If
@@ -312,7 +312,7 @@ Partial Public Class frmAssiImportFileBeobachtungen
             End If
 
             Select Case cFMTargetField.FieldType
-                Case clsEnums.eImportTargetFieldType.UserField
+                Case clsEnums.eImportTargetFieldType.Zusatz_UserField
 
                     ' The generic "UserField" target gets a fresh object for each column (ID_UF
                     ' 0), so several file columns can each become their own user field. Any other
@@ -320,7 +320,7 @@ Partial Public Class frmAssiImportFileBeobachtungen
                     ' the last column mapped to it sets that value.
                     If cFMTargetField.Key.Trim.ToUpper = "UserField".ToUpper Then
 
-                        Dim tImportTargetField As New clsImportTargetField("UserField", clsEnums.eImportTargetFieldType.UserField)
+                        Dim tImportTargetField As New clsImportTargetField("UserField", clsEnums.eImportTargetFieldType.Zusatz_UserField)
 
                         tImportTargetField.Caption = cFMTargetField.Caption
                         tImportTargetField.ID_UF = 0

@@ -1,6 +1,5 @@
 Imports System.ComponentModel
 
-Imports NORNERIO.Standard.Controls
 Imports NORNERIO.Standard.Controls.DevEx
 Imports NORNERIO.Standard.GIS
 Imports NORNERIO.MultiBaseCS.BaseClasses
@@ -74,7 +73,7 @@ Namespace DevEx
           txt_FieldName_Rasterwert.Value = "- keine Auswahl -"
           txt_FieldName_Toleranz.Value = "- keine Auswahl -"
 
-          txt_Standard_EPSG.EPSG = clsCoordinateSystems.eKnownEPSGSystems.WGS84_4326_LatLon
+          txt_Standard_EPSG.EPSG = clsCoordinateSystems.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84
 
         ' Geodata files supply coordinates from the geometry. X and Y become read-only text, and
         ' EPSG, map grid and grid value cannot be mapped.
@@ -140,7 +139,7 @@ Namespace DevEx
           If Coord.EPSG > 0 Then
             txt_Standard_EPSG.EPSG = Coord.EPSG
           Else
-            txt_Standard_EPSG.EPSG = clsCoordinateSystems.eKnownEPSGSystems.WGS84_4326_LatLon
+            txt_Standard_EPSG.EPSG = clsCoordinateSystems.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84
           End If
 
       End Select
@@ -187,7 +186,7 @@ Namespace DevEx
         NotUsedFields.Clear()
         NotUsedFields.Add(Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Toleranz))
         With txt_Standard_Toleranz
-          .Type = FilterTextBox.eType.Combo
+          .Type = FilterTextBox.eType.DropDownList
           .OwnerForm = ParentForm
           .AddDataTable(Application.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Toleranz, False),
                         Application.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Toleranz),
@@ -381,12 +380,7 @@ Namespace DevEx
 
         Select Case ImportField.FieldType
 
-          Case clsEnums.eImportTargetFieldType.CheckedListBox,
-               clsEnums.eImportTargetFieldType.Combobox,
-               clsEnums.eImportTargetFieldType.Combobox_Extended,
-               clsEnums.eImportTargetFieldType.ComboboxMandatory,
-               clsEnums.eImportTargetFieldType.ComboboxSubTypMandatory,
-               clsEnums.eImportTargetFieldType.RadioButtonList
+          Case clsEnums.eImportTargetFieldType.Data_With_Reference_ID
 
             ' Lookup fields resolve IDs through the shared combo dataset. Detail and category
             ' fields use the detail field's reference list with columns ID and Wert.
@@ -394,11 +388,7 @@ Namespace DevEx
             DisplayMember = Application.NetObjects.ComboBoxDatasets.DisplayMember(ImportField.ComboDatasetTyp)
             ValueMember = Application.NetObjects.ComboBoxDatasets.ValueMember(ImportField.ComboDatasetTyp)
 
-          Case clsEnums.eImportTargetFieldType.DetailField_Combo,
-               clsEnums.eImportTargetFieldType.DetailField_CheckedListBox,
-               clsEnums.eImportTargetFieldType.Kategorie_DefaultKey,
-               clsEnums.eImportTargetFieldType.Kategorie_Key,
-               clsEnums.eImportTargetFieldType.Kategorie_Value
+          Case clsEnums.eImportTargetFieldType.Zusatz_StandardField_With_Reference_ID
 
             DetailField = New clsDetailField(Application, ImportField.ID_UF)
             ValueDataTable = DetailField.RefListDataset().Tables(0)
@@ -433,17 +423,8 @@ Namespace DevEx
             ' Zuordnungswert finden
             Select Case ImportField.FieldType
 
-              Case clsEnums.eImportTargetFieldType.CheckedListBox,
-                   clsEnums.eImportTargetFieldType.Combobox,
-                   clsEnums.eImportTargetFieldType.Combobox_Extended,
-                   clsEnums.eImportTargetFieldType.ComboboxMandatory,
-                   clsEnums.eImportTargetFieldType.ComboboxSubTypMandatory,
-                   clsEnums.eImportTargetFieldType.RadioButtonList,
-                   clsEnums.eImportTargetFieldType.DetailField_Combo,
-                   clsEnums.eImportTargetFieldType.DetailField_CheckedListBox,
-                   clsEnums.eImportTargetFieldType.Kategorie_DefaultKey,
-                   clsEnums.eImportTargetFieldType.Kategorie_Key,
-                   clsEnums.eImportTargetFieldType.Kategorie_Value
+              Case clsEnums.eImportTargetFieldType.Data_With_Reference_ID,
+                   clsEnums.eImportTargetFieldType.Zusatz_StandardField_With_Reference_ID
 
                 ' Zuordnungswert finden
                 If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(MultiBaseCSValueID) Then Continue For
@@ -453,7 +434,7 @@ Namespace DevEx
 
                 MultiBaseCSValue = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(DataArray(0).Item(DisplayMember), "")
 
-              Case clsEnums.eImportTargetFieldType.Artname
+              Case clsEnums.eImportTargetFieldType.Extended_Art
                 If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(MultiBaseCSValueID) Then Continue For
                 ' Artname IDs resolve through the species data. For other field types the row is
                 ' written with an empty target text.
@@ -546,22 +527,13 @@ Namespace DevEx
 
         Select Case ImportField.FieldType
 
-          Case clsEnums.eImportTargetFieldType.CheckedListBox,
-               clsEnums.eImportTargetFieldType.Combobox,
-               clsEnums.eImportTargetFieldType.Combobox_Extended,
-               clsEnums.eImportTargetFieldType.ComboboxMandatory,
-               clsEnums.eImportTargetFieldType.ComboboxSubTypMandatory,
-               clsEnums.eImportTargetFieldType.RadioButtonList
+          Case clsEnums.eImportTargetFieldType.Data_With_Reference_ID
 
             ValueDataTable = Application.NetObjects.ComboBoxDatasets.StdDataTable(ImportField.ComboDatasetTyp, False)
             DisplayMember = Application.NetObjects.ComboBoxDatasets.DisplayMember(ImportField.ComboDatasetTyp)
             ValueMember = Application.NetObjects.ComboBoxDatasets.ValueMember(ImportField.ComboDatasetTyp)
 
-          Case clsEnums.eImportTargetFieldType.DetailField_Combo,
-               clsEnums.eImportTargetFieldType.DetailField_CheckedListBox,
-               clsEnums.eImportTargetFieldType.Kategorie_DefaultKey,
-               clsEnums.eImportTargetFieldType.Kategorie_Key,
-               clsEnums.eImportTargetFieldType.Kategorie_Value
+          Case clsEnums.eImportTargetFieldType.Zusatz_StandardField_With_Reference_ID
 
             DetailField = New clsDetailField(Application, ImportField.ID_UF)
             ValueDataTable = DetailField.RefListDataset().Tables(0)
@@ -585,17 +557,8 @@ Namespace DevEx
 
           Select Case ImportField.FieldType
 
-            Case clsEnums.eImportTargetFieldType.CheckedListBox,
-                 clsEnums.eImportTargetFieldType.Combobox,
-                 clsEnums.eImportTargetFieldType.Combobox_Extended,
-                 clsEnums.eImportTargetFieldType.ComboboxMandatory,
-                 clsEnums.eImportTargetFieldType.ComboboxSubTypMandatory,
-                 clsEnums.eImportTargetFieldType.RadioButtonList,
-                 clsEnums.eImportTargetFieldType.DetailField_Combo,
-                 clsEnums.eImportTargetFieldType.DetailField_CheckedListBox,
-                 clsEnums.eImportTargetFieldType.Kategorie_DefaultKey,
-                 clsEnums.eImportTargetFieldType.Kategorie_Key,
-                 clsEnums.eImportTargetFieldType.Kategorie_Value
+            Case clsEnums.eImportTargetFieldType.Data_With_Reference_ID,
+                 clsEnums.eImportTargetFieldType.Zusatz_StandardField_With_Reference_ID
 
               ' Zuordnungswert finden
               If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(MultiBaseCSValueID) Then Continue For
@@ -604,7 +567,7 @@ Namespace DevEx
 
               MultiBaseCSValue = NORNERIO.Standard.Components.clsGlobalFunctions.NZ(DataArray(0).Item(DisplayMember), "")
 
-            Case clsEnums.eImportTargetFieldType.Artname
+            Case clsEnums.eImportTargetFieldType.Extended_Art
               If Not NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(MultiBaseCSValueID) Then Continue For
               MultiBaseCSValue = Application.NetObjects.ArtData.ArtData(CInt(MultiBaseCSValueID)).DisplayText
 

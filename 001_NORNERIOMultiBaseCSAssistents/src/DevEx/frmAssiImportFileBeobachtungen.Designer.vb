@@ -339,7 +339,7 @@ Partial Class frmAssiImportFileBeobachtungen
     Me.txt_Standard_Toleranz.Name = "txt_Standard_Toleranz"
     Me.txt_Standard_Toleranz.Size = New System.Drawing.Size(438, 21)
     Me.txt_Standard_Toleranz.TabIndex = 1
-    Me.txt_Standard_Toleranz.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.USingle
+    Me.txt_Standard_Toleranz.Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDownList
     '
     'txt_FieldName_X
     '

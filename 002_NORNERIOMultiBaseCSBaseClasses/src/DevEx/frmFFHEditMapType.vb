@@ -31,7 +31,7 @@ Public Class frmFFHEditMapType
 
     Private ReadOnly Property Maps As clsWebTileDienste
         Get
-            If _MapView Is Nothing Then _MapView = _App.NetObjects.GetWMTSProvider()
+            If _MapView Is Nothing Then _MapView = New clsWebTileDienste
             Return _MapView
         End Get
     End Property
@@ -74,14 +74,13 @@ Public Class frmFFHEditMapType
                     Next
                 Next
             Case 3
-                Dim Gruppen As Collection
+                Dim Gruppen As List(Of String)
 
                 Dim WMSGruppen As New SortedList
 
                 Gruppen = WMSServices.Groups
 
-                ' Collection is 1-based, unlike the SortedList below.
-                For i = 1 To Gruppen.Count
+                For i = 0 To Gruppen.Count - 1
                     ' The SortedList orders the groups by name. Add raises an exception if a group
                     ' name occurs twice.
                     WMSGruppen.Add(Gruppen(i), Gruppen(i))

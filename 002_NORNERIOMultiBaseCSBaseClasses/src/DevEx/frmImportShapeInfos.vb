@@ -107,7 +107,7 @@ Public Class frmImportShapeInfos
 			.AddItem(CType(clsEnums.eShapeInfoImportField.Biotop, Integer).ToString, "Biotop", "", Nothing)
 			.AddItem(CType(clsEnums.eShapeInfoImportField.Merkmal, Integer).ToString, "Merkmal", "", Nothing)
 			.AddItem(CType(clsEnums.eShapeInfoImportField.Region, Integer).ToString, "Region", "", Nothing)
-			.AddItem(CType(clsEnums.eShapeInfoImportField.Ortsbez, Integer).ToString, "Ortsbezeichnung", "", Nothing)
+			.AddItem(CType(clsEnums.eShapeInfoImportField.Ortsbezeichnung, Integer).ToString, "Ortsbezeichnung", "", Nothing)
 			.AddItem(CType(clsEnums.eShapeInfoImportField.Zusatzfeld, Integer).ToString, "Zusatzfeld", "", Nothing)
 			.Value = "0"
 		End With
@@ -183,7 +183,7 @@ Public Class frmImportShapeInfos
 			Exit Sub
 		End If
 
-		If _ShapeFile.Geometrieart <> Geometrieart.Polygon Then
+		If _ShapeFile.Geometrieart <> Geometrieart.Flaeche Then
 			If ShowMsg Then clsTaskDialog.ZeigeMeldung(Nothing, "Keine Polygon-Shape-Datei", "Die gewählte Shape-Datei ist keine Polygon-Shape-Datei.", Text, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
 			_ShapeFile = Nothing
 			Exit Sub

@@ -75,7 +75,7 @@ Namespace DevEx
                 ' txtAnzahlMaennlich holds the flowering count and txtAnzahlWeiblich the
                 ' non-flowering count. An empty or non-numeric entry stores Nothing, not 0.
                 Select Case _Beobachtung.ID_Kategorie
-                    Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eKategorie.Flora, NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eKategorie.Vegetation
+                    Case NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eKategorie.Pflanzen, NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eKategorie.Pilze
                         If Optionen.ViewControlSettingsGroup.IsAnzahlBluehend Then
                             If IsNumber(txtAnzahlMaennlich.Value) Then
                                 .AnzahlBluehend = CInt(txtAnzahlMaennlich.Value)
@@ -136,7 +136,7 @@ Namespace DevEx
 
             ' The builder is shared by all four lists, so it must be cleared before each one.
             mFilterString.Clear()
-            oInvalidItems = _App.NetObjects.InvalidRefListItems.GetInvalidItems(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.tabRefVerhalten, _Beobachtung.ID_Kategorie, ID_Gruppe, ID_Art, _App.System.Bundesland)
+            oInvalidItems = _App.NetObjects.InvalidRefListItems.GetInvalidItems(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.tblVerhalten, _Beobachtung.ID_Kategorie, ID_Gruppe, ID_Art, _App.System.Bundesland)
             For Each RefTextID In oInvalidItems
                 If mFilterString.Length > 0 Then mFilterString.Append(" AND ")
                 mFilterString.Append("ID_Verhalten <> " & RefTextID)
@@ -144,7 +144,7 @@ Namespace DevEx
             txtVerhalten.DataFilter = mFilterString.ToString
 
             mFilterString.Clear()
-            oInvalidItems = _App.NetObjects.InvalidRefListItems.GetInvalidItems(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.tabRefNachweistyp, _Beobachtung.ID_Kategorie, ID_Gruppe, ID_Art, _App.System.Bundesland)
+            oInvalidItems = _App.NetObjects.InvalidRefListItems.GetInvalidItems(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.tblNachweistyp, _Beobachtung.ID_Kategorie, ID_Gruppe, ID_Art, _App.System.Bundesland)
             For Each RefTextID In oInvalidItems
                 If mFilterString.Length > 0 Then mFilterString.Append(" AND ")
                 mFilterString.Append("ID_Nachweistyp <> " & RefTextID)
@@ -152,7 +152,7 @@ Namespace DevEx
             txtNachweistyp.DataFilter = mFilterString.ToString
 
             mFilterString.Clear()
-            oInvalidItems = _App.NetObjects.InvalidRefListItems.GetInvalidItems(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.tabRefReproduktion, _Beobachtung.ID_Kategorie, ID_Gruppe, ID_Art, _App.System.Bundesland)
+            oInvalidItems = _App.NetObjects.InvalidRefListItems.GetInvalidItems(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.tblReproduktion, _Beobachtung.ID_Kategorie, ID_Gruppe, ID_Art, _App.System.Bundesland)
             For Each RefTextID In oInvalidItems
                 If mFilterString.Length > 0 Then mFilterString.Append(" AND ")
                 mFilterString.Append("ID_Reproduktion <> " & RefTextID)
@@ -160,7 +160,7 @@ Namespace DevEx
             txtReproduktion.DataFilter = mFilterString.ToString
 
             mFilterString.Clear()
-            oInvalidItems = _App.NetObjects.InvalidRefListItems.GetInvalidItems(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.tabRefEinheit, _Beobachtung.ID_Kategorie, ID_Gruppe, ID_Art, _App.System.Bundesland)
+            oInvalidItems = _App.NetObjects.InvalidRefListItems.GetInvalidItems(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.tblEinheiten, _Beobachtung.ID_Kategorie, ID_Gruppe, ID_Art, _App.System.Bundesland)
             For Each RefTextID In oInvalidItems
                 If mFilterString.Length > 0 Then mFilterString.Append(" AND ")
                 mFilterString.Append("ID_Einheit <> " & RefTextID)
@@ -173,7 +173,7 @@ Namespace DevEx
         ''' value is not numeric, the text is cleared. The species is resolved the same way as in
         ''' SetCheckRefItemsValid.
         ''' </summary>
-        Private Sub SetDescriptionRefListItems(oFilterTextBox As FilterTextBox, ByVal RefListTable As NORNERIO.MultiBaseCS.Tables.clsTables.eTables)
+        Private Sub SetDescriptionRefListItems(oFilterTextBox As NORNERIO.Standard.Controls.DevEx.FilterTextBox, ByVal RefListTable As NORNERIO.MultiBaseCS.Tables.clsTables.eTables)
             Dim mDescriptions As List(Of String)
             Dim mFilterString As New StringBuilder
             Dim ID_Art As Integer = 0
@@ -223,22 +223,22 @@ Namespace DevEx
 
 
             If IsNumber(Werttext(txtVerhalten)) Then
-                If Not _App.NetObjects.InvalidRefListItems.IsItemValid(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.tabRefVerhalten, CInt(Werttext(txtVerhalten)), ID_Kategorie, ID_Gruppe, ID_Art, _App.System.Bundesland, mErrorMessage) Then
+                If Not _App.NetObjects.InvalidRefListItems.IsItemValid(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.tblVerhalten, CInt(Werttext(txtVerhalten)), ID_Kategorie, ID_Gruppe, ID_Art, _App.System.Bundesland, mErrorMessage) Then
                     mErrors.Add(mErrorMessage)
                 End If
             End If
             If IsNumber(Werttext(txtNachweistyp)) Then
-                If Not _App.NetObjects.InvalidRefListItems.IsItemValid(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.tabRefNachweistyp, CInt(Werttext(txtNachweistyp)), ID_Kategorie, ID_Gruppe, ID_Art, _App.System.Bundesland, mErrorMessage) Then
+                If Not _App.NetObjects.InvalidRefListItems.IsItemValid(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.tblNachweistyp, CInt(Werttext(txtNachweistyp)), ID_Kategorie, ID_Gruppe, ID_Art, _App.System.Bundesland, mErrorMessage) Then
                     mErrors.Add(mErrorMessage)
                 End If
             End If
             If IsNumber(Werttext(txtReproduktion)) Then
-                If Not _App.NetObjects.InvalidRefListItems.IsItemValid(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.tabRefReproduktion, CInt(Werttext(txtReproduktion)), ID_Kategorie, ID_Gruppe, ID_Art, _App.System.Bundesland, mErrorMessage) Then
+                If Not _App.NetObjects.InvalidRefListItems.IsItemValid(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.tblReproduktion, CInt(Werttext(txtReproduktion)), ID_Kategorie, ID_Gruppe, ID_Art, _App.System.Bundesland, mErrorMessage) Then
                     mErrors.Add(mErrorMessage)
                 End If
             End If
             If IsNumber(Werttext(txtEinheit)) Then
-                If Not _App.NetObjects.InvalidRefListItems.IsItemValid(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.tabRefEinheit, CInt(Werttext(txtEinheit)), ID_Kategorie, ID_Gruppe, ID_Art, _App.System.Bundesland, mErrorMessage) Then
+                If Not _App.NetObjects.InvalidRefListItems.IsItemValid(NORNERIO.MultiBaseCS.Tables.clsTables.eTables.tblEinheiten, CInt(Werttext(txtEinheit)), ID_Kategorie, ID_Gruppe, ID_Art, _App.System.Bundesland, mErrorMessage) Then
                     mErrors.Add(mErrorMessage)
                 End If
             End If
@@ -347,14 +347,14 @@ Namespace DevEx
             _Menue.HakenSetzen(cMenu_Art_Fields_Deckung, Optionen.ViewControlSettingsGroup.IsDeckung)
             _Menue.HakenSetzen(cMenu_Art_Fields_Traegerbaum, Optionen.ViewControlSettingsGroup.IsTraegerbaum)
 
-            _Menue.Eintrag(cMenu_Allgemein_Copy).Visible = (_App.Version.AppType > clsVersion.eAppType.stAnwendung)
-            _Menue.TrennerZeigen(cMenu_Allgemein_CopySeperator, (_App.Version.AppType > clsVersion.eAppType.stAnwendung))
+            _Menue.Eintrag(cMenu_Allgemein_Copy).Visible = (_App.Version.AppType > BaseClasses.clsEnums.eAppType.Home)
+            _Menue.TrennerZeigen(cMenu_Allgemein_CopySeperator, (_App.Version.AppType > BaseClasses.clsEnums.eAppType.Home))
 
             ' Lock entries appear only for a record with a GUID. The user needs both the lock
             ' permission and the LockItemEnableDisable right. Only one of enable or disable shows,
             ' depending on _IsLocked.
             If GUID_Daten.Trim <> "" Then
-                Dim bShowLockItems As Boolean = _App.UserRights.AllowLockItems And _App.User.HasRights(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eUserRights.LockItemEnableDisable, "")
+                Dim bShowLockItems As Boolean = _App.UserRights.AllowLockItems And _App.User.HasRights(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eUserRights.eEditLockStatus, "")
                 _Menue.TrennerZeigen(cMenu_Allgemein_Lock_Splitter, bShowLockItems)
                 _Menue.Eintrag(cMenu_Allgemein_Lock_Enable).Visible = bShowLockItems And Not _IsLocked
                 _Menue.Eintrag(cMenu_Allgemein_Lock_Disable).Visible = bShowLockItems And _IsLocked
@@ -389,7 +389,7 @@ Namespace DevEx
         Private Sub AenderungsschutzUmschalten()
             ' The same two rights are checked here and again in SetNewLockStatus. Edits are stored
             ' before the lock status changes.
-            If _App.UserRights.AllowLockItems And _App.User.HasRights(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eUserRights.LockItemEnableDisable, "") Then
+            If _App.UserRights.AllowLockItems And _App.User.HasRights(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eUserRights.eEditLockStatus, "") Then
                 StoreData()
                 SetNewLockStatus(Not IsLocked)
                 RefreshEnabled()
@@ -404,7 +404,7 @@ Namespace DevEx
         Private Sub SetNewLockStatus(ByVal NewStatus As Boolean)
             If Beobachtung.GUID_Daten.Trim = "" Then Exit Sub
             If Not _App.UserRights.AllowLockItems Then Exit Sub
-            If Not _App.User.HasRights(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eUserRights.LockItemEnableDisable, "") Then Exit Sub
+            If Not _App.User.HasRights(NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eUserRights.eEditLockStatus, "") Then Exit Sub
 
             Me.UseWaitCursor = True
             Me.Cursor = Cursors.WaitCursor
@@ -413,7 +413,7 @@ Namespace DevEx
                 Using FormEditLockStatus As New frmEditLockStatus
                     With FormEditLockStatus
                         .Application = _App
-                        .ID_Entity = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eLockEntity.LockEntityBeobachtungsdaten
+                        .ID_Entity = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eLockEntity.Beobachtungen
                         .GUIDs_Clear()
                         .GUID_Add(Beobachtung.GUID_Daten)
                         If .ShowDialog(Me) <> DialogResult.OK Then

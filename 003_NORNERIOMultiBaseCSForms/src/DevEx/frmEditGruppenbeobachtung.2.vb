@@ -184,20 +184,20 @@ Partial Public Class frmEditGruppenbeobachtung
 
         '  Ikonen
         Dim bmp1 As Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Fernglas)
-        Me.cmdArtSearch.ImageOptions.Image = bmp1
-        Me.cmdArtSearch.Visible = True
+        Me._cmdArtSearch.ImageOptions.Image = bmp1
+        Me._cmdArtSearch.Visible = True
 
         Dim bmpGlb As Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Optionen)
-        Me.cmdAllgemeinMenu.ImageOptions.Image = bmpGlb
-        Me.cmdAllgemeinMenu.Visible = True
+        Me._cmdAllgemeinMenu.ImageOptions.Image = bmpGlb
+        Me._cmdAllgemeinMenu.Visible = True
 
         Dim bmpAddin As Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.AddinSprung)
         ' Unlike the search and options buttons, this button and the lock button are not made
         ' visible here.
-        Me.cmdGotoAddIn.ImageOptions.Image = bmpAddin
+        Me._cmdGotoAddIn.ImageOptions.Image = bmpAddin
 
         Dim bmpLock As Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Lock)
-        Me.cmdLock.ImageOptions.Image = bmpLock
+        Me._cmdLock.ImageOptions.Image = bmpLock
 
 
         '  Status: Leisten und Labels
@@ -208,11 +208,11 @@ Partial Public Class frmEditGruppenbeobachtung
         With Me.txtAllochthonie
             ' Clearing first leaves only the Ja and Nein entries in the list.
             .Clear()
-            .AddItem(eAllochthonie.Ja, "Ja")
-            .AddItem(eAllochthonie.Nein, "Nein")
+            .AddItem(eJaNein.Ja, "Ja")
+            .AddItem(eJaNein.Nein, "Nein")
             .IsButtonVisible = False
             ' New records start as Nein until the user picks something else.
-            .Value = eAllochthonie.Nein      ' Vorbelegen, Preset
+            .Value = eJaNein.Nein      ' Vorbelegen, Preset
         End With
 
         ' The saved size and position are looked up under cRegistryName.
@@ -231,14 +231,14 @@ Partial Public Class frmEditGruppenbeobachtung
                 ' ClearStyles runs before the styles are added, so the rules never pile up. txtArt
                 ' and txtArtExtended get the same rules and should be changed together.
                 .ClearStyles()
-                .AddStyle("ID_TaxaStatus", eTaxaStatus.Gueltig.ToString, Nothing, FontStyle.Bold)
-                .AddStyle("ID_TaxaStatus", eTaxaStatus.geloescht_aktuell_kein_Nachfolger.ToString, Nothing, FontStyle.Strikeout)
+                .AddStyle("ID_TaxaStatus", eTaxaStatus.TaxaGueltig.ToString, Nothing, FontStyle.Bold)
+                .AddStyle("ID_TaxaStatus", eTaxaStatus.TaxaUngueltig.ToString, Nothing, FontStyle.Strikeout)
             End With
 
             With txtArtExtended
                 .ClearStyles()
-                .AddStyle("ID_TaxaStatus", eTaxaStatus.Gueltig.ToString, Nothing, FontStyle.Bold)
-                .AddStyle("ID_TaxaStatus", eTaxaStatus.geloescht_aktuell_kein_Nachfolger.ToString, Nothing, FontStyle.Strikeout)
+                .AddStyle("ID_TaxaStatus", eTaxaStatus.TaxaGueltig.ToString, Nothing, FontStyle.Bold)
+                .AddStyle("ID_TaxaStatus", eTaxaStatus.TaxaUngueltig.ToString, Nothing, FontStyle.Strikeout)
             End With
         End If
         _IsInit = True
@@ -306,7 +306,7 @@ Partial Public Class frmEditGruppenbeobachtung
         _Menue.TrennerSetzen(cMenu_Allgemein_CopySeperator)
 
         ' Felder
-        Dim mSubFields As DXSubMenuItem = _Menue.UntermenuAnlegen(_ContextMenu_Allgemein, cMenu_Allgemein_Fields, "Sichtbarkeit von Eingabefeldern")
+        Dim mSubFields As DXSubMenuItem = _Menue.UntermenuAnlegen(_ContextMenu_Allgemein, cMenu_Allgemein_Fields, "Sichtbarkeit von Eingabefeldern", Nothing)
         ' HakenAnlegen creates check items. Each one switches the visibility of one input field.
         _Menue.HakenAnlegen(mSubFields, cMenu_Allgemein_Fields_Bestimmer, "Bestimmer", Nothing, "Bestimmer", Sub(a, b) Menu_Clicked(a, b))
         _Menue.HakenAnlegen(mSubFields, cMenu_Allgemein_Fields_Sammlung, "Sammlung", Nothing, "Sammlung", Sub(a, b) Menu_Clicked(a, b))

@@ -39,76 +39,76 @@ Partial Public Class frmEditGruppenbeobachtung
             ' content when there is no observation loaded. The same rule holds for every copy
             ' entry below.
             Case 500002 ' Menu_Edit_Data_Copy_GUID_Observation
-                System.Windows.Clipboard.Clear()
+                System.Windows.Forms.Clipboard.Clear()
                 If _Beobachtung IsNot Nothing Then
-                    System.Windows.Clipboard.SetText(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.GUID_Daten, ""))
+                    System.Windows.Forms.Clipboard.SetText(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.GUID_Daten, ""))
                 End If
 
             Case 500001 ' Menu_Edit_Data_Copy_ID_Observation
-                System.Windows.Clipboard.Clear()
+                System.Windows.Forms.Clipboard.Clear()
                 If _Beobachtung IsNot Nothing Then
-                    System.Windows.Clipboard.SetText(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.ID_Daten, ""))
+                    System.Windows.Forms.Clipboard.SetText(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.ID_Daten, ""))
                 End If
 
             Case 500004 ' Menu_Edit_Data_Copy_GUID_Observer
-                System.Windows.Clipboard.Clear()
+                System.Windows.Forms.Clipboard.Clear()
                 If _Beobachtung IsNot Nothing Then
-                    System.Windows.Clipboard.SetText(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.GUID_Bestimmer, ""))
+                    System.Windows.Forms.Clipboard.SetText(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.GUID_Bestimmer, ""))
                 End If
 
             Case 500005 ' Menu_Edit_Data_Copy_GUID_Collector
-                System.Windows.Clipboard.Clear()
+                System.Windows.Forms.Clipboard.Clear()
                 If _Beobachtung IsNot Nothing Then
-                    System.Windows.Clipboard.SetText(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.GUID_Sammlung, ""))
+                    System.Windows.Forms.Clipboard.SetText(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.GUID_Sammlung, ""))
                 End If
 
             Case 500011 ' Menu_Edit_Data_Copy_ID_Species
-                System.Windows.Clipboard.Clear()
+                System.Windows.Forms.Clipboard.Clear()
                 If _Beobachtung IsNot Nothing Then
-                    System.Windows.Clipboard.SetText(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.ID_Art, ""))
+                    System.Windows.Forms.Clipboard.SetText(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.ID_Art, ""))
                 End If
 
             Case 500017 ' Menu_Edit_Data_Copy_ID_Einheit
-                System.Windows.Clipboard.Clear()
+                System.Windows.Forms.Clipboard.Clear()
                 If _Beobachtung IsNot Nothing Then
-                    System.Windows.Clipboard.SetText(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.ID_Einheit, ""))
+                    System.Windows.Forms.Clipboard.SetText(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.ID_Einheit, ""))
                 End If
 
             Case 500012 ' Menu_Edit_Data_Copy_ID_Evidence
-                System.Windows.Clipboard.Clear()
+                System.Windows.Forms.Clipboard.Clear()
                 If _Beobachtung IsNot Nothing Then
-                    System.Windows.Clipboard.SetText(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.ID_Nachweistyp, ""))
+                    System.Windows.Forms.Clipboard.SetText(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.ID_Nachweistyp, ""))
                 End If
 
             Case 500014 ' Menu_Edit_Data_Copy_ID_Quality
-                System.Windows.Clipboard.Clear()
+                System.Windows.Forms.Clipboard.Clear()
                 If _Beobachtung IsNot Nothing Then
-                    System.Windows.Clipboard.SetText(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.ID_Qualitaet, ""))
+                    System.Windows.Forms.Clipboard.SetText(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.ID_Qualitaet, ""))
                 End If
 
             Case 500016 ' Menu_Edit_Data_Copy_ID_Habitat
-                System.Windows.Clipboard.Clear()
+                System.Windows.Forms.Clipboard.Clear()
                 If _Beobachtung IsNot Nothing Then
-                    System.Windows.Clipboard.SetText(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.ID_Quartiertyp, ""))
+                    System.Windows.Forms.Clipboard.SetText(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.ID_Quartiertyp, ""))
                 End If
 
             Case 500015 ' Menu_Edit_Data_Copy_ID_Reproduktion
-                System.Windows.Clipboard.Clear()
+                System.Windows.Forms.Clipboard.Clear()
                 If _Beobachtung IsNot Nothing Then
-                    System.Windows.Clipboard.SetText(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.ID_Reproduktion, ""))
+                    System.Windows.Forms.Clipboard.SetText(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.ID_Reproduktion, ""))
                 End If
 
             Case 500013 ' Menu_Edit_Data_Copy_ID_Behavior
-                System.Windows.Clipboard.Clear()
+                System.Windows.Forms.Clipboard.Clear()
                 If _Beobachtung IsNot Nothing Then
-                    System.Windows.Clipboard.SetText(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.ID_Verhalten, ""))
+                    System.Windows.Forms.Clipboard.SetText(NORNERIO.Standard.Components.clsGlobalFunctions.NZ(_Beobachtung.ID_Verhalten, ""))
                 End If
 
             ' Unlocking needs both the application-wide lock permission and the user's right.
             ' Pending edits are stored before the lock status changes, and enabled states are
             ' refreshed afterwards to match the new status.
             Case 200007 ' Menu_Edit_Data_Lock_Unlock
-                If _App.UserRights.AllowLockItems And _App.User.HasRights(clsEnums.eUserRights.LockUnlockData) Then
+                If _App.UserRights.AllowLockItems And _App.User.HasRights(clsEnums.eUserRights.eEditLockStatus) Then
                     ' Data speichern
                     StoreData(False)
                     SetNewLockStatus(False)
@@ -118,7 +118,7 @@ Partial Public Class frmEditGruppenbeobachtung
             ' Same rights and order as for unlocking: store first, then lock, then refresh the
             ' enabled states.
             Case 200006 ' Menu_Edit_Data_Lock_Lock
-                If _App.UserRights.AllowLockItems And _App.User.HasRights(clsEnums.eUserRights.LockUnlockData) Then
+                If _App.UserRights.AllowLockItems And _App.User.HasRights(clsEnums.eUserRights.eEditLockStatus) Then
                     ' Data speichern
                     StoreData(False)
                     SetNewLockStatus(True)
@@ -289,22 +289,22 @@ Partial Public Class frmEditGruppenbeobachtung
 
             ' The placeholder dataset is refreshed before its table is read, so the list reflects
             ' current data.
-            _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.DummyArten)
+            _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.DummyArt)
 
             ' Visible Columns
             sVisible.Clear()
-            sVisible.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.DummyArten))
+            sVisible.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.DummyArt))
 
             With txtArtExtended
-                .Type = FilterTextBox.eType.Dummy
+                .Type = FilterTextBox.eType.DropDown
                 .OwnerForm = Me.ParentForm
                 .AddDataTable(_App.NetObjects.
                         ComboBoxDatasets.
-                        StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.DummyArten,
+                        StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.DummyArt,
                                      True,
                                      _Beobachtung.ID_Kategorie), _
-                                     _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.DummyArten),
-                                     _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.DummyArten),
+                                     _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.DummyArt),
+                                     _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.DummyArt),
                             sVisible)
             End With
             ' Tag holds the category whose species list is loaded. "0" marks the box as holding
@@ -349,7 +349,7 @@ Partial Public Class frmEditGruppenbeobachtung
                 sVisible.Add(sArtValueMember)
 
                 With txtArtExtended
-                    .Type = FilterTextBox.eType.Art
+                    .Type = FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
                     .AddDataTable(_App.NetObjects.
                         ComboBoxDatasets.

@@ -1,5 +1,6 @@
 Imports System.Text
 Imports NORNERIO.MultiBaseCS.BaseClasses
+Imports NORNERIO.MultiBaseCS.BaseClasses.Extensions
 Imports NORNERIO.MultiBaseCS.BaseClasses.clsBeobachtungen_MP
 Imports NORNERIO.MultiBaseCS.Interfaces
 Imports NORNERIO.MultiBaseCS.Tables
@@ -30,18 +31,18 @@ Partial Public Class frmEditGruppenbeobachtung
         ' GUID-shaped string. Every other field passes sValue through unchanged.
         If Control.Equals(txtBestimmer) Then
             If sValue.Trim = "" Then sValue = New Guid().ToString().FormatGUID_Std()
-            If txtBestimmer.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Bestimmer) Then
+            If txtBestimmer.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Beobachter) Then
                 lst.Clear()
-                lst.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Bestimmer))
+                lst.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter))
                 With txtBestimmer
-                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.ComboBox
+                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Bestimmer, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Bestimmer), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Bestimmer), lst)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Beobachter, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter), lst)
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtBestimmer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Bestimmer)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtBestimmer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beobachter)
             End If
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBestimmer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Bestimmer, sValue) Then _App.NetObjects.ComboBoxDatasets.AddValue(txtBestimmer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Bestimmer, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBestimmer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beobachter, sValue) Then _App.NetObjects.ComboBoxDatasets.AddValue(txtBestimmer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Beobachter, sValue)
             If txtBestimmer.MustRefresh Then txtBestimmer.Refresh()
             txtBestimmer.Value = sValue
         End If
@@ -52,7 +53,7 @@ Partial Public Class frmEditGruppenbeobachtung
                 lst.Clear()
                 lst.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Sammlung))
                 With txtSammlung
-                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.ComboBox
+                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Sammlung, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Sammlung), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Sammlung), lst)
                 End With
@@ -132,7 +133,7 @@ Partial Public Class frmEditGruppenbeobachtung
                     sWhereClaues.Append("Anzahl > 0 OR ID_Art IN (" & CStr(9999990 + iID_Kategorie) & "," & CStr(10000000 + iID_Kategorie) & "," & CStr(10000010 + iID_Kategorie) & ")")
                 End If
                 ' Special groups always use the SpezielleArten dataset, whatever the category.
-                eDatasetTyp = clsComboBoxDatasets.eComboDatasetTyp.SpezielleArten
+                eDatasetTyp = clsComboBoxDatasets.eComboDatasetTyp.ArtenSpezielleArtengruppe
             Else
                 _App.NetObjects.ComboBoxDatasets.ID_Parent = 0
 
@@ -147,9 +148,9 @@ Partial Public Class frmEditGruppenbeobachtung
                 ' because the same list serves every field.
                 lst.Add(sDisplayMember)
                 With txtArt
-                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.ComboBox
+                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eDatasetTyp, True, _Beobachtung.ID_Kategorie, clsEnums.eAddInType.Alle, sWhereClaues.ToString), sDisplayMember, _App.NetObjects.ComboBoxDatasets.ValueMember(eDatasetTyp), lst)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eDatasetTyp, True, _Beobachtung.ID_Kategorie, BaseClasses.clsEnums.eAddInType.Unbekannt, sWhereClaues.ToString), sDisplayMember, _App.NetObjects.ComboBoxDatasets.ValueMember(eDatasetTyp), lst)
                 End With
             Else
                 lst.Clear()
@@ -200,7 +201,7 @@ Partial Public Class frmEditGruppenbeobachtung
                 lst.Clear()
                 lst.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp))
                 With txtNachweistyp
-                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.ComboBox
+                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp), _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp), lst)
                 End With
@@ -217,7 +218,7 @@ Partial Public Class frmEditGruppenbeobachtung
             End With
             ' The description list is updated after Value is set, so it reflects the selected
             ' entry.
-            SetDescriptionRefListItems(txtNachweistyp, clsTables.eTables.tblNW_Nachweistyp)
+            SetDescriptionRefListItems(txtNachweistyp, clsTables.eTables.tblNachweistyp)
         End If
 
         If Control.Equals(txtVerhalten) Then
@@ -235,7 +236,7 @@ Partial Public Class frmEditGruppenbeobachtung
                 lst.Clear()
                 lst.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp))
                 With txtVerhalten
-                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.ComboBox
+                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp), _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp), lst)
                 End With
@@ -248,7 +249,7 @@ Partial Public Class frmEditGruppenbeobachtung
                 If .MustRefresh Then .Refresh()
                 .Value = sValue
             End With
-            SetDescriptionRefListItems(txtVerhalten, clsTables.eTables.tblNW_Verhalten)
+            SetDescriptionRefListItems(txtVerhalten, clsTables.eTables.tblVerhalten)
         End If
 
         If Control.Equals(txtQualitaet) Then
@@ -259,7 +260,7 @@ Partial Public Class frmEditGruppenbeobachtung
                 lst.Clear()
                 lst.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp))
                 With txtQualitaet
-                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.ComboBox
+                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp), _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp), lst)
                 End With
@@ -271,7 +272,7 @@ Partial Public Class frmEditGruppenbeobachtung
                 If .MustRefresh Then .Refresh()
                 .Value = sValue
             End With
-            SetDescriptionRefListItems(txtQualitaet, clsTables.eTables.tblAL_Quali)
+            SetDescriptionRefListItems(txtQualitaet, clsTables.eTables.tblQualitaet)
         End If
 
 
@@ -290,7 +291,7 @@ Partial Public Class frmEditGruppenbeobachtung
                 lst.Clear()
                 lst.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp))
                 With txtReproduktion
-                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.ComboBox
+                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp), _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp), lst)
                 End With
@@ -303,30 +304,30 @@ Partial Public Class frmEditGruppenbeobachtung
                 If .MustRefresh Then .Refresh()
                 .Value = sValue
             End With
-            SetDescriptionRefListItems(txtReproduktion, clsTables.eTables.tblNW_Reproduktion)
+            SetDescriptionRefListItems(txtReproduktion, clsTables.eTables.tblReproduktion)
         End If
 
         If Control.Equals(txtSubstrat) Then
             ' Substrate, substrate state, coverage, host tree and roost store no Tag. They reload
             ' only when the control has no table or the dataset left the cache.
-            If txtSubstrat.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Substratart) Then
-                Dim eComboDatasetTyp = clsComboBoxDatasets.eComboDatasetTyp.Substratart
+            If txtSubstrat.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Substrat) Then
+                Dim eComboDatasetTyp = clsComboBoxDatasets.eComboDatasetTyp.Substrat
                 lst.Clear()
                 lst.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp))
                 With txtSubstrat
-                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.ComboBox
+                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp), _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp), lst)
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtSubstrat.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Substratart)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtSubstrat.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Substrat)
             End If
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtSubstrat.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Substratart, sValue) Then _App.NetObjects.ComboBoxDatasets.AddValue(txtSubstrat.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Substratart, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtSubstrat.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Substrat, sValue) Then _App.NetObjects.ComboBoxDatasets.AddValue(txtSubstrat.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Substrat, sValue)
             With txtSubstrat
                 If .MustRefresh Then .Refresh()
                 .Value = sValue
             End With
-            SetDescriptionRefListItems(txtSubstrat, clsTables.eTables.tblNW_Substratart)
+            SetDescriptionRefListItems(txtSubstrat, clsTables.eTables.tblSubstrat)
         End If
 
         If Control.Equals(txtSubstratzustand) Then
@@ -335,7 +336,7 @@ Partial Public Class frmEditGruppenbeobachtung
                 lst.Clear()
                 lst.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp))
                 With txtSubstratzustand
-                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.ComboBox
+                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp), _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp), lst)
                 End With
@@ -347,7 +348,7 @@ Partial Public Class frmEditGruppenbeobachtung
                 If .MustRefresh Then .Refresh()
                 .Value = sValue
             End With
-            SetDescriptionRefListItems(txtSubstratzustand, clsTables.eTables.tblNW_Substratzustand)
+            SetDescriptionRefListItems(txtSubstratzustand, clsTables.eTables.tblSubstratzustand)
         End If
 
         If Control.Equals(txtDeckungsgrad) Then
@@ -356,7 +357,7 @@ Partial Public Class frmEditGruppenbeobachtung
                 lst.Clear()
                 lst.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp))
                 With txtDeckungsgrad
-                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.ComboBox
+                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp), _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp), lst)
                 End With
@@ -368,23 +369,23 @@ Partial Public Class frmEditGruppenbeobachtung
                 If .MustRefresh Then .Refresh()
                 .Value = sValue
             End With
-            SetDescriptionRefListItems(txtDeckungsgrad, clsTables.eTables.tblAL_Deckung)
+            SetDescriptionRefListItems(txtDeckungsgrad, clsTables.eTables.tblDeckungsgrad)
         End If
 
         If Control.Equals(txtTraegerbaum) Then
-            If txtTraegerbaum.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.NW_Traegerbaum) Then
-                Dim eComboDatasetTyp = clsComboBoxDatasets.eComboDatasetTyp.NW_Traegerbaum
+            If txtTraegerbaum.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Traegerbaeume) Then
+                Dim eComboDatasetTyp = clsComboBoxDatasets.eComboDatasetTyp.Traegerbaeume
                 lst.Clear()
                 lst.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp))
                 With txtTraegerbaum
-                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.ComboBox
+                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp), _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp), lst)
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtTraegerbaum.DataTable, clsComboBoxDatasets.eComboDatasetTyp.NW_Traegerbaum)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtTraegerbaum.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Traegerbaeume)
             End If
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtTraegerbaum.DataTable, clsComboBoxDatasets.eComboDatasetTyp.NW_Traegerbaum, sValue) Then _App.NetObjects.ComboBoxDatasets.AddValue(txtTraegerbaum.DataTable, clsComboBoxDatasets.eComboDatasetTyp.NW_Traegerbaum, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtTraegerbaum.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Traegerbaeume, sValue) Then _App.NetObjects.ComboBoxDatasets.AddValue(txtTraegerbaum.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Traegerbaeume, sValue)
             With txtTraegerbaum
                 If .MustRefresh Then .Refresh()
                 .Value = sValue
@@ -392,24 +393,24 @@ Partial Public Class frmEditGruppenbeobachtung
         End If
 
         If Control.Equals(txtQuartier) Then
-            If txtQuartier.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Quartier) Then
-                Dim eComboDatasetTyp = clsComboBoxDatasets.eComboDatasetTyp.Quartier
+            If txtQuartier.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Quartiertyp) Then
+                Dim eComboDatasetTyp = clsComboBoxDatasets.eComboDatasetTyp.Quartiertyp
                 lst.Clear()
                 lst.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp))
                 With txtQuartier
-                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.ComboBox
+                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp), _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp), lst)
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtQuartier.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Quartier)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtQuartier.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Quartiertyp)
             End If
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtQuartier.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Quartier, sValue) Then _App.NetObjects.ComboBoxDatasets.AddValue(txtQuartier.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Quartier, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtQuartier.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Quartiertyp, sValue) Then _App.NetObjects.ComboBoxDatasets.AddValue(txtQuartier.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Quartiertyp, sValue)
             With txtQuartier
                 If .MustRefresh Then .Refresh()
                 .Value = sValue
             End With
-            SetDescriptionRefListItems(txtQuartier, clsTables.eTables.tblAL_Quartier)
+            SetDescriptionRefListItems(txtQuartier, clsTables.eTables.tblQuartiertyp)
         End If
 
         If Control.Equals(txtAlter) Then
@@ -423,7 +424,7 @@ Partial Public Class frmEditGruppenbeobachtung
                 lst.Clear()
                 lst.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp))
                 With txtAlter
-                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.ComboBox
+                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = ParentForm
                     ' ID_AddIn is passed to StdDataTable for this field only, which is why it is
                     ' part of the age cache key.
@@ -440,26 +441,26 @@ Partial Public Class frmEditGruppenbeobachtung
                 If .MustRefresh Then .Refresh()
                 .Value = sValue
             End With
-            SetDescriptionRefListItems(txtAlter, clsTables.eTables.tblNW_Alter)
+            SetDescriptionRefListItems(txtAlter, clsTables.eTables.tblAlter)
         End If
 
         If Control.Equals(txtAnzahlGenauigkeit) Then
             ' Count certainty has no category check. The Tag written below is not read anywhere in
             ' this method.
-            If Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Nachweisgenauigkeit) Then txtAnzahlGenauigkeit.ClearDataTable()
+            If Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitAnzahl) Then txtAnzahlGenauigkeit.ClearDataTable()
             If txtAnzahlGenauigkeit.DataTable Is Nothing Then
-                Dim eComboDatasetTyp = clsComboBoxDatasets.eComboDatasetTyp.Nachweisgenauigkeit
+                Dim eComboDatasetTyp = clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitAnzahl
                 lst.Clear()
                 lst.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp))
                 With txtAnzahlGenauigkeit
-                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.ComboBox
+                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp), _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp), lst)
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtAnzahlGenauigkeit.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Nachweisgenauigkeit)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtAnzahlGenauigkeit.DataTable, clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitAnzahl)
             End If
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtAnzahlGenauigkeit.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Nachweisgenauigkeit, sValue) Then _App.NetObjects.ComboBoxDatasets.AddValue(txtAnzahlGenauigkeit.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Nachweisgenauigkeit, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtAnzahlGenauigkeit.DataTable, clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitAnzahl, sValue) Then _App.NetObjects.ComboBoxDatasets.AddValue(txtAnzahlGenauigkeit.DataTable, clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitAnzahl, sValue)
             ' The category is recorded but not compared when this field is reloaded.
             CType(txtAnzahlGenauigkeit, Control).Tag = _Beobachtung.ID_Kategorie
             With txtAnzahlGenauigkeit
@@ -469,7 +470,7 @@ Partial Public Class frmEditGruppenbeobachtung
         End If
 
         If Control.Equals(txtEinheit) Then
-            If Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Einheitart) Then txtEinheit.ClearDataTable()
+            If Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Einheit) Then txtEinheit.ClearDataTable()
             If Not txtEinheit.DataTable Is Nothing Then
                 ' The unit table is cached per category in the same way as evidence type,
                 ' behaviour and reproduction.
@@ -480,24 +481,24 @@ Partial Public Class frmEditGruppenbeobachtung
             ' Any cache miss or category change has already cleared the table, so only the Nothing
             ' case needs a rebuild.
             If txtEinheit.DataTable Is Nothing Then
-                Dim eComboDatasetTyp = clsComboBoxDatasets.eComboDatasetTyp.Einheitart
+                Dim eComboDatasetTyp = clsComboBoxDatasets.eComboDatasetTyp.Einheit
                 lst.Clear()
                 lst.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp))
                 With txtEinheit
-                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.ComboBox
+                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp), _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp), lst)
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtEinheit.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Einheitart)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtEinheit.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Einheit)
             End If
-            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtEinheit.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Einheitart, sValue) Then _App.NetObjects.ComboBoxDatasets.AddValue(txtEinheit.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Einheitart, sValue)
+            If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtEinheit.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Einheit, sValue) Then _App.NetObjects.ComboBoxDatasets.AddValue(txtEinheit.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Einheit, sValue)
             CType(txtEinheit, Control).Tag = _Beobachtung.ID_Kategorie
             With txtEinheit
                 If .MustRefresh Then .Refresh()
                 .Value = sValue
             End With
-            SetDescriptionRefListItems(txtEinheit, clsTables.eTables.tblNW_Einheitart)
+            SetDescriptionRefListItems(txtEinheit, clsTables.eTables.tblEinheiten)
         End If
 
         If Control.Equals(txtNachweissicherheit) Then
@@ -509,7 +510,7 @@ Partial Public Class frmEditGruppenbeobachtung
                 lst.Clear()
                 lst.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp))
                 With txtNachweissicherheit
-                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.ComboBox
+                    .Type = NORNERIO.Standard.Controls.DevEx.FilterTextBox.eType.DropDown
                     .OwnerForm = ParentForm
                     .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(eComboDatasetTyp, True, _Beobachtung.ID_Kategorie), _App.NetObjects.ComboBoxDatasets.DisplayMember(eComboDatasetTyp), _App.NetObjects.ComboBoxDatasets.ValueMember(eComboDatasetTyp), lst)
                 End With

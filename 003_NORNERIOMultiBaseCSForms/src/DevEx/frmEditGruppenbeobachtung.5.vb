@@ -38,7 +38,7 @@ Partial Class frmEditGruppenbeobachtung
 		txtQuartier.Value = ""
 		txtEinheit.Value = ""
 		' Allochthonie resets to Autochthon rather than to an empty value.
-		txtAllochthonie.Value = clsEnums.eAllochton.Autochthon
+		txtAllochthonie.Value = clsEnums.eJaNein.Nein
 		txtAnzahlMaennlich.Value = ""
 		txtAnzahlWeiblich.Value = ""
 		txtDetails.Value = ""
@@ -63,7 +63,7 @@ Partial Class frmEditGruppenbeobachtung
 		' DoEvents lets the wait cursor appear before the blocking load starts.
 		UseWaitCursor = True
 		Cursor = Cursors.Default
-		Application.DoEvents()
+		System.Windows.Forms.Application.DoEvents()
 		Dim dtStart As DateTime = Now()
 
 		_Bars.Caption(1) = ""
@@ -146,13 +146,13 @@ Partial Class frmEditGruppenbeobachtung
 		' Title precedence: special group, then group, then the new category, and otherwise the
 		' entry's stored category.
 		If New_ID_SpezielleGruppe > 0 Then
-			txt = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.SpezielleGruppe, New_ID_SpezielleGruppe, 4) '4 = clsEnums.eSprache.Deutsch
+			txt = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.SpezielleArtengruppen, New_ID_SpezielleGruppe, 4) '4 = clsEnums.eSprache.Deutsch
 		ElseIf New_ID_Gruppe > 0 Then
-			txt = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Gruppe, New_ID_Gruppe, 4) '4 = clsEnums.eSprache.Deutsch
+			txt = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Artengruppen, New_ID_Gruppe, 4) '4 = clsEnums.eSprache.Deutsch
 		ElseIf New_ID_Kategorie > 0 Then
-			txt = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Kategorie, New_ID_Kategorie, 4) '4 = clsEnums.eSprache.Deutsch
+			txt = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Kategorien, New_ID_Kategorie, 4) '4 = clsEnums.eSprache.Deutsch
 		Else
-			txt = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Kategorie, Beobachtung.ID_Kategorie, 4) '4 = clsEnums.eSprache.Deutsch
+			txt = _App.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Kategorien, Beobachtung.ID_Kategorie, 4) '4 = clsEnums.eSprache.Deutsch
 		End If
 		If Beobachtung_IsNew Then
 			KopfTitel("Beobachtung hinzufügen (" & txt & ")")
@@ -170,7 +170,7 @@ Partial Class frmEditGruppenbeobachtung
 
 		UseWaitCursor = False
 		Cursor = Cursors.Default
-		Application.DoEvents()
+		System.Windows.Forms.Application.DoEvents()
 	End Sub
 
 	Private Sub LoadPreserveDataFromRegistry()
@@ -187,30 +187,30 @@ Partial Class frmEditGruppenbeobachtung
 		If Optionen.RequiredFields.Bestimmer Then bLoad = True
 		If bLoad Then
 			If Optionen.NewDataPreserveFields.IsPreserveBestimmer Then
-				_Beobachtung.GUID_Bestimmer = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Bestimmer)
+				_Beobachtung.GUID_Bestimmer = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.GUID_Bestimmer)
 			End If
 		End If
 
 		If Optionen.ViewControlSettingsGroup.IsSammlung Then
 			If Optionen.NewDataPreserveFields.IsPreserveSammlung Then
-				_Beobachtung.GUID_Sammlung = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Sammlung)
+				_Beobachtung.GUID_Sammlung = Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.GUID_Sammlung)
 			End If
 		End If
 
 		If Optionen.NewDataPreserveFields.IsPreserveArt Then
 			' Values are stored as text. The IsNumber check keeps an empty or non-numeric entry
 			' from reaching CInt and leaves the field unchanged.
-			If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Art, eKat)) Then
-				_Beobachtung.ID_Art = CInt(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Art, eKat))
+			If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Art, eKat)) Then
+				_Beobachtung.ID_Art = CInt(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Art, eKat))
 			End If
 			If _Beobachtung.IsNegativnachweis Then
-				If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ArtNegativ, eKat)) Then
-					_Beobachtung.ID_Art_Negativnachweis = CInt(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ArtNegativ, eKat))
+				If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Art_Negativnachweis, eKat)) Then
+					_Beobachtung.ID_Art_Negativnachweis = CInt(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Art_Negativnachweis, eKat))
 				End If
 			End If
 			If _Beobachtung.IsNichtKartiert Then
-				If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ArtNichtKartiert, eKat)) Then
-					_Beobachtung.ID_Art_NichtKartiert = CInt(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ArtNichtKartiert, eKat))
+				If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Art_NichtKartiert, eKat)) Then
+					_Beobachtung.ID_Art_NichtKartiert = CInt(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Art_NichtKartiert, eKat))
 				End If
 			End If
 			If _Beobachtung.IsDummyArt Then
@@ -221,20 +221,20 @@ Partial Class frmEditGruppenbeobachtung
 		End If
 
 		If Optionen.NewDataPreserveFields.IsPreserveNachweistyp Then
-			If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Nachweistyp, eKat)) Then
-				_Beobachtung.ID_Nachweistyp = CInt(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Nachweistyp, eKat))
+			If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Nachweistyp, eKat)) Then
+				_Beobachtung.ID_Nachweistyp = CInt(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Nachweistyp, eKat))
 			End If
 		End If
 
 		If Optionen.NewDataPreserveFields.IsPreserveVerhalten Then
-			If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Verhalten, eKat)) Then
-				_Beobachtung.ID_Verhalten = CInt(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Verhalten, eKat))
+			If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Verhalten, eKat)) Then
+				_Beobachtung.ID_Verhalten = CInt(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Verhalten, eKat))
 			End If
 		End If
 
 		If Optionen.NewDataPreserveFields.IsPreserveReproduktion Then
-			If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Reproduktion, eKat)) Then
-				_Beobachtung.ID_Reproduktion = CInt(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Reproduktion, eKat))
+			If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Reproduktion, eKat)) Then
+				_Beobachtung.ID_Reproduktion = CInt(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Reproduktion, eKat))
 			End If
 		End If
 
@@ -242,62 +242,62 @@ Partial Class frmEditGruppenbeobachtung
 		If Optionen.RequiredFields.Einheit Then bLoad = True
 		If bLoad Then
 			If Optionen.NewDataPreserveFields.IsPreserveEinheit Then
-				If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Einheit, eKat)) Then
-					_Beobachtung.ID_Einheit = CInt(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Einheit, eKat))
+				If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Einheit, eKat)) Then
+					_Beobachtung.ID_Einheit = CInt(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Einheit, eKat))
 				End If
 			End If
 		End If
 		' Substrate, substrate condition, host tree and cover are restored only for the two
-		' Quartierdetails categories, and only when their fields are shown.
+		' plant and fungus categories, and only when their fields are shown.
 		Select Case eKat
-			Case clsEnums.eKategorie.Quartierdetails, clsEnums.eKategorie.QuartierdetailsAlleArten
+			Case clsEnums.eKategorie.Pflanzen, clsEnums.eKategorie.Pilze
 				bLoad = Optionen.ViewControlSettingsGroup.IsSubstrat
 			Case Else
 				bLoad = False
 		End Select
 		If bLoad Then
 			If Optionen.NewDataPreserveFields.IsPreserveSubstrat Then
-				If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Substrat, eKat)) Then
-					_Beobachtung.ID_Substrat = CInt(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Substrat, eKat))
+				If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Substrat, eKat)) Then
+					_Beobachtung.ID_Substrat = CInt(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Substrat, eKat))
 				End If
 			End If
 		End If
 		Select Case eKat
-			Case clsEnums.eKategorie.Quartierdetails, clsEnums.eKategorie.QuartierdetailsAlleArten
+			Case clsEnums.eKategorie.Pflanzen, clsEnums.eKategorie.Pilze
 				bLoad = Optionen.ViewControlSettingsGroup.IsSubstratzustand
 			Case Else
 				bLoad = False
 		End Select
 		If bLoad Then
 			If Optionen.NewDataPreserveFields.IsPreserveSubstratzustand Then
-				If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Substratzustand, eKat)) Then
-					_Beobachtung.ID_Substratzustand = CInt(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Substratzustand, eKat))
+				If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Substratzustand, eKat)) Then
+					_Beobachtung.ID_Substratzustand = CInt(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Substratzustand, eKat))
 				End If
 			End If
 		End If
 		Select Case eKat
-			Case clsEnums.eKategorie.Quartierdetails, clsEnums.eKategorie.QuartierdetailsAlleArten
+			Case clsEnums.eKategorie.Pflanzen, clsEnums.eKategorie.Pilze
 				bLoad = Optionen.ViewControlSettingsGroup.IsTraegerbaum
 			Case Else
 				bLoad = False
 		End Select
 		If bLoad Then
 			If Optionen.NewDataPreserveFields.IsPreserveTraegerbaum Then
-				If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Traegerbaum, eKat)) Then
-					_Beobachtung.ID_Traegerbaum = CInt(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Traegerbaum, eKat))
+				If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Traegerbaum, eKat)) Then
+					_Beobachtung.ID_Traegerbaum = CInt(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Traegerbaum, eKat))
 				End If
 			End If
 		End If
 		Select Case eKat
-			Case clsEnums.eKategorie.Quartierdetails, clsEnums.eKategorie.QuartierdetailsAlleArten
+			Case clsEnums.eKategorie.Pflanzen, clsEnums.eKategorie.Pilze
 				bLoad = Optionen.ViewControlSettingsGroup.IsDeckung
 			Case Else
 				bLoad = False
 		End Select
 		If bLoad Then
 			If Optionen.NewDataPreserveFields.IsPreserveDeckungsgrad Then
-				If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Deckung, eKat)) Then
-					_Beobachtung.ID_Deckungsgrad = CInt(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Deckung, eKat))
+				If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Deckungsgrad, eKat)) Then
+					_Beobachtung.ID_Deckungsgrad = CInt(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Deckungsgrad, eKat))
 				End If
 			End If
 		End If
@@ -311,8 +311,8 @@ Partial Class frmEditGruppenbeobachtung
 		End If
 		If bLoad Then
 			If Optionen.NewDataPreserveFields.IsPreserveQuartiertyp Then
-				If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Quartiertyp, eKat)) Then
-					_Beobachtung.ID_Quartiertyp = CInt(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Quartiertyp, eKat))
+				If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Quartiertyp, eKat)) Then
+					_Beobachtung.ID_Quartiertyp = CInt(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Quartiertyp, eKat))
 				End If
 			End If
 		End If
@@ -321,14 +321,14 @@ Partial Class frmEditGruppenbeobachtung
 		If Optionen.NewDataPreserveFields.IsPreserveAnzahl Then
 			' Count precision, minimum and maximum are stored once for all categories, unlike the
 			' per-category values above.
-			If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.GenauigkeitAnzahl)) Then
-				_Beobachtung.ID_GenauigkeitAnzahl = CInt(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.GenauigkeitAnzahl))
+			If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Genauigkeit_Anzahl)) Then
+				_Beobachtung.ID_GenauigkeitAnzahl = CInt(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.ID_Genauigkeit_Anzahl))
 			End If
-			If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.AnzahlMin)) Then
-				_Beobachtung.AnzahlMin = CInt(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.AnzahlMin))
+			If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Anzahl_Min)) Then
+				_Beobachtung.AnzahlMin = CInt(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Anzahl_Min))
 			End If
-			If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.AnzahlMax)) Then
-				_Beobachtung.AnzahlMax = CInt(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.AnzahlMax))
+			If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Anzahl_Max)) Then
+				_Beobachtung.AnzahlMax = CInt(Optionen.NewDataPreserveFields.Data(clsNewDataPreserveFields.eDataField.Anzahl_Max))
 			End If
 		End If
 
@@ -343,7 +343,7 @@ Partial Class frmEditGruppenbeobachtung
 		' Refreshes the shared combo datasets and drops each combo's cached table, so the lists
 		' are rebuilt on the next check.
 		If ReloadCombos Then
-			_App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Beobachtung)
+			_App.NetObjects.ComboBoxDatasets.Refresh()
 
 			txtBestimmer.ClearDataTable()
 			txtSammlung.ClearDataTable()
@@ -396,7 +396,7 @@ Partial Class frmEditGruppenbeobachtung
 			If itemDeckungsgrad.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Always Then CheckCombo(txtDeckungsgrad, _Beobachtung.ID_Deckungsgrad)
 
 			' Maps the Boolean flag onto the enum value expected by the combo.
-			txtAllochthonie.Value = CInt(IIf(_Beobachtung.Allochthonie, clsEnums.eAllochton.Allochthon, clsEnums.eAllochton.Autochthon))
+			txtAllochthonie.Value = CInt(IIf(_Beobachtung.Allochthonie, clsEnums.eJaNein.Ja, clsEnums.eJaNein.Nein))
 
 			' Count control and precision combo are filled only when the count item is shown.
 			If itemAnzahl.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Always Then
@@ -413,11 +413,11 @@ Partial Class frmEditGruppenbeobachtung
 
 			If itemNachweissicherheit.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Always Then CheckCombo(txtNachweissicherheit, _Beobachtung.ID_Nachweissicherheit)
 
-			' For Quartierdetails categories the male and female fields show the flowering and
+			' For plant and fungus categories the male and female fields show the flowering and
 			' non-flowering counts. Both are cleared first, so a missing value leaves the field
 			' empty.
 			Select Case _Beobachtung.ID_Kategorie
-				Case clsEnums.eKategorie.Quartierdetails, clsEnums.eKategorie.QuartierdetailsAlleArten
+				Case clsEnums.eKategorie.Pflanzen, clsEnums.eKategorie.Pilze
 					txtAnzahlMaennlich.Value = ""
 					txtAnzahlWeiblich.Value = ""
 
@@ -442,9 +442,9 @@ Partial Class frmEditGruppenbeobachtung
 			' A new entry needs the create right. An existing one needs the change right, checked
 			' against the entry's owner.
 			If _Beobachtung.GUID_Daten.Trim = "" Then
-				_CanEditBeobachtung = _App.User.HasRights(clsEnums.eUserRights.Edit_Create)
+				_CanEditBeobachtung = _App.User.HasRights(clsEnums.eUserRights.eAddNew)
 			Else
-				_CanEditBeobachtung = _App.User.HasRights(clsEnums.eUserRights.Edit_Change, _Beobachtung.GUID_User)
+				_CanEditBeobachtung = _App.User.HasRights(clsEnums.eUserRights.eEdit, _Beobachtung.GUID_User)
 			End If
 
 			' RefreshEnabled runs after the lock and rights are set, since both are assigned just

@@ -29,7 +29,7 @@ Partial Public Class frmEditGruppenbeobachtung
     Private Sub SearchArt()
         Dim Init As Integer = 0
         Dim SelAusProj As Integer = 0
-        Dim formArtSearch As frmSearchArt
+        Dim formArtSearch As UserControls.frmSearchArt
 
         ' The dialog never opens for a record that may not be edited.
         If CanEditBeobachtung = False Then Exit Sub
@@ -39,11 +39,11 @@ Partial Public Class frmEditGruppenbeobachtung
         ' The search dialog is stored in _App.Objects and reused. Every later call gets the same
         ' instance, so all options below are set again each time instead of relying on what a
         ' previous caller left.
-        If _App.Objects.Exists(clsApplication_Objects.eObjects.frmSearchArt) = False Then
-            formArtSearch = New frmSearchArt(_App)
-            _App.Objects.AddObject(clsApplication_Objects.eObjects.frmSearchArt, formArtSearch)
+        If _App.Objects.Exists(clsApplication_Objects.eObjects.SearchArt) = False Then
+            formArtSearch = New UserControls.frmSearchArt(_App)
+            _App.Objects.AddObject(clsApplication_Objects.eObjects.SearchArt, formArtSearch)
         End If
-        formArtSearch = _App.Objects.GetObject(clsApplication_Objects.eObjects.frmSearchArt)
+        formArtSearch = _App.Objects.GetObject(clsApplication_Objects.eObjects.SearchArt)
 
         With formArtSearch
             .UseFilterArtentyp = True
@@ -128,28 +128,29 @@ Partial Public Class frmEditGruppenbeobachtung
         _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Sammlung)
         _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Beobachter)
 
-        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Beobachtung_Allochthonie)
-        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Beobachtung_Nachweissicherheit)
+        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.JaNein)
+        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Nachweissicherheit)
 
-        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Beobachtung_Nachweistyp)
-        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Beobachtung_Qualität)
-        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Beobachtung_Vermehrung)
+        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Nachweistyp)
+        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Qualitaet)
+        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Reproduktion)
 
-        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Beobachtung_Alternativzuordnung)
-        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Beobachtung_Alters_Sex)
-        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Beobachtung_Anzahl_Genauigkeit)
-        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Beobachtung_Deckungsgrad)
-        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Beobachtung_Einheiten)
+        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.DummyArt)
+        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Alter)
+        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.GenauigkeitAnzahl)
+        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Deckungsgrad)
+        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Einheit)
 
-        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Beobachtung_Substrat)
-        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Beobachtung_Substratzustand)
-        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Beobachtung_Traegerbaum)
+        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Substrat)
+        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Substratzustand)
+        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Traegerbaeume)
 
-        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Beobachtung_Verhalten)
+        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Verhalten)
 
-        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.ArtDetailsvorgaben)
+        ' set aside: no species-detail presets list (ArtDetailsvorgaben) among the combo datasets of this version
+        ' _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.ArtDetailsvorgaben)
 
-        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Beobachtung_Quartier)
+        _App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Quartiertyp)
 
         ' The species list is loaded for the record's category, so it is reloaded only when a
         ' record is present.
@@ -285,7 +286,7 @@ Partial Public Class frmEditGruppenbeobachtung
         txtAnzahlMaennlich.IsReadOnly = CanEditBeobachtung = False
         txtAnzahlWeiblich.IsReadOnly = CanEditBeobachtung = False
         txtDetails.IsReadOnly = CanEditBeobachtung = False
-        txtBemerkung.ReadOnly = CanEditBeobachtung = False
+        txtBemerkung.Properties.ReadOnly = CanEditBeobachtung = False
         txtAnzahlGenauigkeit.IsReadOnly = CanEditBeobachtung = False
         txtAlter.IsReadOnly = CanEditBeobachtung = False
         txtSubstrat.IsReadOnly = CanEditBeobachtung = False
@@ -316,9 +317,9 @@ Partial Public Class frmEditGruppenbeobachtung
                     ' Records from ES_Projekte show Ringnummer and records from ES_Ringe show
                     ' RingnummerText. Other sources show only ID_Daten.
                     Select Case _Beobachtung.ID_AddIn
-                        Case clsEnums.eAddInType.ES_Projekte
+                        Case BaseClasses.clsEnums.eAddInType.BatBase
                             KopfZusatz("ID_Daten: " & _Beobachtung.ID_Daten & ", Ringnummer: " & _Beobachtung.Ringnummer & "")
-                        Case clsEnums.eAddInType.ES_Ringe
+                        Case BaseClasses.clsEnums.eAddInType.Birdbase
                             KopfZusatz("ID_Daten: " & _Beobachtung.ID_Daten & ", Ringnummer: " & _Beobachtung.RingnummerText & "")
                         Case Else
                             KopfZusatz("ID_Daten: " & _Beobachtung.ID_Daten & "")
@@ -336,14 +337,14 @@ Partial Public Class frmEditGruppenbeobachtung
                 KopfknopfSetzen(_cmdLock, _cmdLock.Visible, True)
                 ' Both conditions are needed: AllowLockItems must be enabled for the application
                 ' and granted to the current user.
-                If _App.UserRights.AllowLockItems = True And _App.User.HasRights(clsEnums.eUserRights.AllowLockItems, "", "", "") = True Then
+                If _App.UserRights.AllowLockItems = True And _App.User.HasRights(BaseClasses.clsEnums.eUserRights.eEditLockStatus, "", "", "") = True Then
                     _cmdLock.ToolTip = "Änderungsschutz aktiv, hier klicken, um den Änderungsschutz auszuschalten"
                 Else
                     _cmdLock.ToolTip = "Änderungsschutz aktiv"
                 End If
             Else
                 KopfknopfSetzen(_cmdLock, _cmdLock.Visible, False)
-                If _App.UserRights.AllowLockItems = True And _App.User.HasRights(clsEnums.eUserRights.AllowLockItems, "", "", "") = True Then
+                If _App.UserRights.AllowLockItems = True And _App.User.HasRights(BaseClasses.clsEnums.eUserRights.eEditLockStatus, "", "", "") = True Then
                     _cmdLock.ToolTip = "Änderungsschutz nicht aktiv, hier klicken, um den Änderungsschutz einzuschalten"
                     _cmdLock.Visible = True
                 End If
@@ -354,7 +355,7 @@ Partial Public Class frmEditGruppenbeobachtung
             If _Beobachtung.ID_AddIn > 0 Then
                 _cmdGotoAddIn.Visible = True
                 ' The tooltip names the add-in by the enum description of ID_AddIn.
-                _cmdGotoAddIn.ToolTip = "Aus Erweiterung " & clsEnums.GetEnumDescription(CType(_Beobachtung.ID_AddIn, clsEnums.eAddInType))
+                _cmdGotoAddIn.ToolTip = "Aus Erweiterung " & BaseClasses.clsEnums.GetEnumDescription(CType(_Beobachtung.ID_AddIn, BaseClasses.clsEnums.eAddInType))
             Else
                 _cmdGotoAddIn.Visible = False
             End If

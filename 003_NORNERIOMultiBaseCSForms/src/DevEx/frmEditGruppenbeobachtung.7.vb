@@ -60,13 +60,13 @@ Partial Public Class frmEditGruppenbeobachtung
         ' ***** Alter
         blnIsVisible = False
         If _Beobachtung IsNot Nothing Then
-            ' Without an observation Alter stays hidden. Tagebeobachtung and Fotoaufnahme follow
-            ' the option. Tierbeobachtung shows it only for a bat when ID_AddIn is 13. All other
+            ' Without an observation Alter stays hidden. Voegel and Pflanzen follow
+            ' the option. Saeugetiere shows it only for a bat when ID_AddIn is 13. All other
             ' categories hide it.
             Select Case _Beobachtung.ID_Kategorie
-                Case eKategorie.Tagebeobachtung
+                Case eKategorie.Voegel
                     blnIsVisible = Optionen.ViewControlSettingsGroup.IsAlter
-                Case eKategorie.Tierbeobachtung
+                Case eKategorie.Saeugetiere
                     If Standard.BaseClasses.clsGlobalFunctions.IsNumber(Werttext(txtArt)) Then
                         intArtID = CInt(Werttext(txtArt))
                         If clsGlobalFunctions.IsFledermaus(intArtID, _App) Then
@@ -75,7 +75,7 @@ Partial Public Class frmEditGruppenbeobachtung
                             End If
                         End If
                     End If
-                Case eKategorie.Fotoaufnahme
+                Case eKategorie.Pflanzen
                     blnIsVisible = Optionen.ViewControlSettingsGroup.IsAlter
             End Select
         End If
@@ -126,11 +126,11 @@ Partial Public Class frmEditGruppenbeobachtung
 
         ' ***** Substrat
         blnIsVisible = False
-        ' Substrat, Substratzustand, Träger/Baum and Deckungsgrad appear only for Fotoaufnahme and
-        ' Habitat. Without an observation they stay hidden.
+        ' Substrat, Substratzustand, Träger/Baum and Deckungsgrad appear only for Pflanzen and
+        ' Pilze. Without an observation they stay hidden.
         If _Beobachtung IsNot Nothing Then
             Select Case _Beobachtung.ID_Kategorie
-                Case eKategorie.Fotoaufnahme, eKategorie.Habitat
+                Case eKategorie.Pflanzen, eKategorie.Pilze
                     blnIsVisible = Optionen.ViewControlSettingsGroup.IsSubstrat
             End Select
         End If
@@ -140,7 +140,7 @@ Partial Public Class frmEditGruppenbeobachtung
         blnIsVisible = False
         If _Beobachtung IsNot Nothing Then
             Select Case _Beobachtung.ID_Kategorie
-                Case eKategorie.Fotoaufnahme, eKategorie.Habitat
+                Case eKategorie.Pflanzen, eKategorie.Pilze
                     blnIsVisible = Optionen.ViewControlSettingsGroup.IsSubstratzustand
             End Select
         End If
@@ -150,7 +150,7 @@ Partial Public Class frmEditGruppenbeobachtung
         blnIsVisible = False
         If _Beobachtung IsNot Nothing Then
             Select Case _Beobachtung.ID_Kategorie
-                Case eKategorie.Fotoaufnahme, eKategorie.Habitat
+                Case eKategorie.Pflanzen, eKategorie.Pilze
                     blnIsVisible = Optionen.ViewControlSettingsGroup.IsTraegerbaum
             End Select
         End If
@@ -160,7 +160,7 @@ Partial Public Class frmEditGruppenbeobachtung
         blnIsVisible = False
         If _Beobachtung IsNot Nothing Then
             Select Case _Beobachtung.ID_Kategorie
-                Case eKategorie.Fotoaufnahme, eKategorie.Habitat
+                Case eKategorie.Pflanzen, eKategorie.Pilze
                     blnIsVisible = Optionen.ViewControlSettingsGroup.IsDeckung
             End Select
         End If
@@ -168,14 +168,14 @@ Partial Public Class frmEditGruppenbeobachtung
 
         ' ***** Anzahl > Details
         blnIsVisible = True
-        ' The labels are reset before the category switch, so leaving Fotoaufnahme or Habitat
+        ' The labels are reset before the category switch, so leaving Pflanzen or Pilze
         ' restores männlich/weiblich. Without an observation both rows are shown with these
         ' labels.
         itemAnzahlMaennlich.Text = "Anzahl männlich"
         itemAnzahlWeiblich.Text = "Anzahl weiblich"
         If _Beobachtung IsNot Nothing Then
             Select Case _Beobachtung.ID_Kategorie
-                Case eKategorie.Fotoaufnahme, eKategorie.Habitat
+                Case eKategorie.Pflanzen, eKategorie.Pilze
                     blnIsVisible = Optionen.ViewControlSettingsGroup.IsAnzahlBluehend
                     ' For plant categories the same two count fields hold flowering and
                     ' non-flowering counts, controlled by IsAnzahlBluehend.
@@ -251,12 +251,12 @@ Partial Public Class frmEditGruppenbeobachtung
         ' Count checks run only while the Anzahl row is shown, so a hidden field never blocks
         ' saving.
         If itemAnzahl.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Always Then
-            Dim enmGenauigkeit As eGenauigkeit_Anzahl = eGenauigkeit_Anzahl.Unbestimmt
+            Dim enmGenauigkeit As eGenauigkeit_Anzahl = eGenauigkeit_Anzahl.Keine_Angaben
             ' A non-numeric Genauigkeit falls back to Unbestimmt, so it takes the Case Else path.
             If Standard.BaseClasses.clsGlobalFunctions.IsNumber(Werttext(txtAnzahlGenauigkeit)) Then enmGenauigkeit = CInt(Werttext(txtAnzahlGenauigkeit))
 
             Select Case enmGenauigkeit
-                Case eGenauigkeit_Anzahl.GenauZaehlbar
+                Case eGenauigkeit_Anzahl.Genau
                     If Anzahl.AnzahlMin Is Nothing OrElse Anzahl.AnzahlMax Is Nothing Then
                         ' Missing or reversed min/max values block saving only for new
                         ' observations. Existing records with such values can still be saved.

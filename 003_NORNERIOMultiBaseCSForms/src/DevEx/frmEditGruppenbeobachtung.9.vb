@@ -107,7 +107,7 @@ Partial Public Class frmEditGruppenbeobachtung
 
             Dim intAnzahlMax As Integer = 0
             Dim intAnzahlSumme As Integer = 0
-            Dim intGenauigkeitAnzahl As BaseClasses.clsEnums.eGenauigkeit_Anzahl = BaseClasses.clsEnums.eGenauigkeit_Anzahl.unknown
+            Dim intGenauigkeitAnzahl As BaseClasses.clsEnums.eGenauigkeit_Anzahl = BaseClasses.clsEnums.eGenauigkeit_Anzahl.Keine_Angaben
             Dim intEinheit As Integer = 0
 
             Dim intID_Art As Integer = 0
@@ -221,8 +221,9 @@ Partial Public Class frmEditGruppenbeobachtung
 
             If Not bIsInitialized Then
                 If strValue.Trim = "0" Then
-                    intGenauigkeitAnzahl = BaseClasses.clsEnums.eGenauigkeit_Anzahl.exakt
-                    intEinheit = BaseClasses.clsEnums.eEinheit_Anzahl.Individuen
+                    intGenauigkeitAnzahl = BaseClasses.clsEnums.eGenauigkeit_Anzahl.Genau
+                    ' set aside: no unit enum (eEinheit_Anzahl: Individuen/Zeiten/ZeitraumAlter, IDs of tblEinheiten) in this version
+                    ' intEinheit = BaseClasses.clsEnums.eEinheit_Anzahl.Individuen
                     intAnzahlSumme = 1
 
                     bIsInitialized = True
@@ -236,8 +237,9 @@ Partial Public Class frmEditGruppenbeobachtung
                 ' unknown.
                 If (Standard.BaseClasses.clsGlobalFunctions.IsNumber(strValue.Trim.Replace(",", "#"))) Then
                     ' Nur eine Zahl
-                    intGenauigkeitAnzahl = BaseClasses.clsEnums.eGenauigkeit_Anzahl.unknown
-                    intEinheit = BaseClasses.clsEnums.eEinheit_Anzahl.Individuen
+                    intGenauigkeitAnzahl = BaseClasses.clsEnums.eGenauigkeit_Anzahl.Keine_Angaben
+                    ' set aside: no unit enum (eEinheit_Anzahl: Individuen/Zeiten/ZeitraumAlter, IDs of tblEinheiten) in this version
+                    ' intEinheit = BaseClasses.clsEnums.eEinheit_Anzahl.Individuen
                     intAnzahlSumme = CInt(strValue.Trim)
 
                     bIsInitialized = True
@@ -261,7 +263,8 @@ Partial Public Class frmEditGruppenbeobachtung
                     Else
                         If Standard.BaseClasses.clsGlobalFunctions.IsNumber(strResult1) Then
                             intAnzahlSumme = CInt(strResult1)
-                            intEinheit = BaseClasses.clsEnums.eEinheit_Anzahl.Zeiten
+                            ' set aside: no unit enum (eEinheit_Anzahl: Individuen/Zeiten/ZeitraumAlter, IDs of tblEinheiten) in this version
+                            ' intEinheit = BaseClasses.clsEnums.eEinheit_Anzahl.Zeiten
                         End If
                     End If
 
@@ -297,16 +300,19 @@ Partial Public Class frmEditGruppenbeobachtung
                 If intAnzahlMaennlich + intAnzahlWeiblich > 0 Then
                     intAnzahlSumme = intAnzahlMaennlich + intAnzahlWeiblich
                     If intAnzahlZeiten > 0 Then
-                        intEinheit = BaseClasses.clsEnums.eEinheit_Anzahl.Zeiten
+                        ' set aside: no unit enum (eEinheit_Anzahl: Individuen/Zeiten/ZeitraumAlter, IDs of tblEinheiten) in this version
+                        ' intEinheit = BaseClasses.clsEnums.eEinheit_Anzahl.Zeiten
                     Else
-                        intEinheit = BaseClasses.clsEnums.eEinheit_Anzahl.Individuen
+                        ' set aside: no unit enum (eEinheit_Anzahl: Individuen/Zeiten/ZeitraumAlter, IDs of tblEinheiten) in this version
+                        ' intEinheit = BaseClasses.clsEnums.eEinheit_Anzahl.Individuen
                     End If
 
                 ElseIf intAnzahlZeiten > 0 AndAlso intAnzahlSumme = 0 Then
                     intAnzahlSumme = intAnzahlZeiten
                     intAnzahlZeiten = 0
 
-                    intEinheit = BaseClasses.clsEnums.eEinheit_Anzahl.ZeitraumAlter
+                    ' set aside: no unit enum (eEinheit_Anzahl: Individuen/Zeiten/ZeitraumAlter, IDs of tblEinheiten) in this version
+                    ' intEinheit = BaseClasses.clsEnums.eEinheit_Anzahl.ZeitraumAlter
 
                 End If
 
@@ -372,8 +378,9 @@ Partial Public Class frmEditGruppenbeobachtung
                         .AnzahlMin = intAnzahlZeiten
                         .AnzahlMaennlich = Nothing
                         .AnzahlWeiblich = Nothing
-                        .ID_GenauigkeitAnzahl = BaseClasses.clsEnums.eGenauigkeit_Anzahl.unknown
-                        .ID_Einheit = BaseClasses.clsEnums.eEinheit_Anzahl.ZeitraumAlter
+                        .ID_GenauigkeitAnzahl = BaseClasses.clsEnums.eGenauigkeit_Anzahl.Keine_Angaben
+                        ' set aside: no unit enum (eEinheit_Anzahl: Individuen/Zeiten/ZeitraumAlter, IDs of tblEinheiten) in this version
+                        ' .ID_Einheit = BaseClasses.clsEnums.eEinheit_Anzahl.ZeitraumAlter
                         .Store(True)
                     End With
                 End If
@@ -452,20 +459,20 @@ Partial Public Class frmEditGruppenbeobachtung
             End If
 
             ' Each lookup field shows the description of its chosen value from its own table.
-            If txt Is txtNachweistyp Then SetDescriptionRefListItems(txt, Tables.clsTables.eTables.tblKartierung_Anlass)
-            If txt Is txtVerhalten Then SetDescriptionRefListItems(txt, Tables.clsTables.eTables.tblKartierung_verhalten)
-            If txt Is txtEinheit Then SetDescriptionRefListItems(txt, Tables.clsTables.eTables.tblKartierung_Einheit)
+            If txt Is txtNachweistyp Then SetDescriptionRefListItems(txt, Tables.clsTables.eTables.tblNachweistyp)
+            If txt Is txtVerhalten Then SetDescriptionRefListItems(txt, Tables.clsTables.eTables.tblVerhalten)
+            If txt Is txtEinheit Then SetDescriptionRefListItems(txt, Tables.clsTables.eTables.tblEinheiten)
 
-            If txt Is txtReproduktion Then SetDescriptionRefListItems(txt, Tables.clsTables.eTables.tblKartierung_Reproduktion)
-            If txt Is txtQualitaet Then SetDescriptionRefListItems(txt, Tables.clsTables.eTables.tblKartierung_Qualität)
-            If txt Is txtQuartier Then SetDescriptionRefListItems(txt, Tables.clsTables.eTables.tblKartierung_Quartier)
+            If txt Is txtReproduktion Then SetDescriptionRefListItems(txt, Tables.clsTables.eTables.tblReproduktion)
+            If txt Is txtQualitaet Then SetDescriptionRefListItems(txt, Tables.clsTables.eTables.tblQualitaet)
+            If txt Is txtQuartier Then SetDescriptionRefListItems(txt, Tables.clsTables.eTables.tblQuartiertyp)
 
-            If txt Is txtAlter Then SetDescriptionRefListItems(txt, Tables.clsTables.eTables.tblKartierung_Alter)
+            If txt Is txtAlter Then SetDescriptionRefListItems(txt, Tables.clsTables.eTables.tblAlter)
 
-            If txt Is txtSubstrat Then SetDescriptionRefListItems(txt, Tables.clsTables.eTables.tblKartierung_Substrat)
-            If txt Is txtSubstratzustand Then SetDescriptionRefListItems(txt, Tables.clsTables.eTables.tblKartierung_substratzustand)
+            If txt Is txtSubstrat Then SetDescriptionRefListItems(txt, Tables.clsTables.eTables.tblSubstrat)
+            If txt Is txtSubstratzustand Then SetDescriptionRefListItems(txt, Tables.clsTables.eTables.tblSubstratzustand)
 
-            If txt Is txtDeckungsgrad Then SetDescriptionRefListItems(txt, Tables.clsTables.eTables.tblKartierung_deckungsgrad)
+            If txt Is txtDeckungsgrad Then SetDescriptionRefListItems(txt, Tables.clsTables.eTables.tblDeckungsgrad)
 
         End If
 

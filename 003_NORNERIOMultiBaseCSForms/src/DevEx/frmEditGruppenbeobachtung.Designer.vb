@@ -314,7 +314,7 @@ Partial Class frmEditGruppenbeobachtung
 		Me.txtAnzahlMaennlich.AccessibleName = "Anzahl männlich"
 		Me.txtAnzahlMaennlich.Location = New System.Drawing.Point(170, 465)
 		Me.txtAnzahlMaennlich.Name = "txtAnzahlMaennlich"
-		Me.txtAnzahlMaennlich.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Int
+		Me.txtAnzahlMaennlich.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
 		Me.txtAnzahlMaennlich.MinimumSize = New System.Drawing.Size(140, 0)
 		Me.txtAnzahlMaennlich.Size = New System.Drawing.Size(520, 21)
 		Me.txtAnzahlMaennlich.TabIndex = 17
@@ -325,7 +325,7 @@ Partial Class frmEditGruppenbeobachtung
 		Me.txtAnzahlWeiblich.AccessibleName = "Anzahl weiblich"
 		Me.txtAnzahlWeiblich.Location = New System.Drawing.Point(170, 490)
 		Me.txtAnzahlWeiblich.Name = "txtAnzahlWeiblich"
-		Me.txtAnzahlWeiblich.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Int
+		Me.txtAnzahlWeiblich.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
 		Me.txtAnzahlWeiblich.MinimumSize = New System.Drawing.Size(140, 0)
 		Me.txtAnzahlWeiblich.Size = New System.Drawing.Size(520, 21)
 		Me.txtAnzahlWeiblich.TabIndex = 18
@@ -337,7 +337,7 @@ Partial Class frmEditGruppenbeobachtung
 		Me.txtDetails.Location = New System.Drawing.Point(170, 515)
 		Me.txtDetails.MaxLength = 255
 		Me.txtDetails.Name = "txtDetails"
-		Me.txtDetails.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Int
+		Me.txtDetails.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Textbox
 		Me.txtDetails.MinimumSize = New System.Drawing.Size(140, 0)
 		Me.txtDetails.Size = New System.Drawing.Size(520, 21)
 		Me.txtDetails.TabIndex = 19
@@ -348,7 +348,7 @@ Partial Class frmEditGruppenbeobachtung
 		Me.txtAllochthonie.AccessibleName = "Allochthonie"
 		Me.txtAllochthonie.Location = New System.Drawing.Point(170, 265)
 		Me.txtAllochthonie.Name = "txtAllochthonie"
-		Me.txtAllochthonie.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.Check
+		Me.txtAllochthonie.Type = NORNERIO.Standard.Controls.DevEx.Eingabe.eType.DropDownList
 		Me.txtAllochthonie.MinimumSize = New System.Drawing.Size(140, 0)
 		Me.txtAllochthonie.Size = New System.Drawing.Size(520, 21)
 		Me.txtAllochthonie.TabIndex = 20

@@ -1,0 +1,95 @@
+Imports System.Reflection
+Imports NORNERIO.MultiBaseCS.BaseClasses
+Imports NORNERIO.MultiBaseCS.Interfaces
+Imports NORNERIO.MultiBaseCS.Assistents.DevEx
+Imports Npgsql
+
+''' <summary>Part 001: the universal file import wizard (frmAssiImportFileBeobachtungen) on a PostgreSQL session.</summary>
+<Collection("Part001")>
+Public Class Part001ImportFileTests
+
+    Private Shared Function NewSession(ByRef Cs As String) As clsApplication
+        Dim Name = "mbcs_ifile_" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Using c As New NpgsqlConnection(TestDb.ConnectionString)
+            c.Open()
+            Using cmd As New NpgsqlCommand("CREATE DATABASE " & Name, c) : cmd.ExecuteNonQuery() : End Using
+        End Using
+        Cs = New NpgsqlConnectionStringBuilder(TestDb.ConnectionString) With {.Database = Name}.ConnectionString
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand("CREATE TABLE MultiBaseCS (ID INT)", c) : cmd.ExecuteNonQuery() : End Using
+        End Using
+        Dim App As New clsApplication
+        Dim ErrorMsg As String = ""
+        App.Database.ConnectDataBaseConnectionString("Provider=NPGSQL;" & Cs, ErrorMsg, False, True, True)
+        Assert.True(App.Database.Version.UpdateDataBase(False, ErrorMsg, False), ErrorMsg)
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand("INSERT INTO tblArten (ID_Art, GUID_Art, SystemCode, Art_Wissenschaftlich, Art_Deutsch, ID_Kategorie) VALUES (2001, @guid, '4.0.0.2001', 'Turdus merula', 'Turdus merula', 4)", c)
+                cmd.Parameters.AddWithValue("guid", Guid.NewGuid)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        Return App
+    End Function
+
+    Private Shared Function Run(Frm As frmAssiImportFileBeobachtungen, Name As String, Arg As String) As Object
+        Return GetType(frmAssiImportFileBeobachtungen).GetMethod(Name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Frm, {Arg})
+    End Function
+
+    Private Shared Function Wizard(Frm As Form) As NORNERIO.Standard.Controls.DevEx.WizardEx
+        Return CType(Frm.Controls.Find("WizardControl", True)(0), NORNERIO.Standard.Controls.DevEx.WizardEx)
+    End Function
+
+    ''' <summary>Shows the wizard, loads the table file and goes on to the value mapping page.</summary>
+    Private Shared Function OpenWizard(App As clsApplication, Datei As String) As frmAssiImportFileBeobachtungen
+        Dim Frm As New frmAssiImportFileBeobachtungen(App)
+        Frm.Show()
+        Run(Frm, "RefreshTables", Datei)
+        For i = 1 To 4 : Wizard(Frm).Weiter() : Next
+        Assert.Equal("Page_ReferenceMapping", Wizard(Frm).SelectedPage.Name)
+        Return Frm
+    End Function
+
+    ' Job: a table file of observations is imported with a value mapping saved in one wizard and loaded in the next.
+    <Fact>
+    Public Sub ImportFileWizard_SavedValueMapping_IsLoadedAndImported()
+        Dim Cs As String = ""
+        Dim App = NewSession(Cs)
+        Dim Table As New DataTable("Beobachtungen")
+        For Each Col In {"Art", "Datum", "Bemerkung"} : Table.Columns.Add(Col) : Next
+        ' A new name each run: the wizard remembers finished value mappings in the registry.
+        Dim Name = "Drossel " & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Dim Key = "ID_ART|" & Name.ToUpper
+        Table.Rows.Add(Name, "2024-05-01", "Garten")
+        Table.Rows.Add(Name, "2024-05-02", "Hof")
+        Dim Datei = IO.Path.Combine(IO.Path.GetTempPath(), "ifile_" & Guid.NewGuid.ToString("N").Substring(0, 8) & ".xlsx")
+        Dim Zuordnung = IO.Path.ChangeExtension(Datei, ".xml")
+        Assert.True(New NORNERIO.Standard.Controls.clsXLSX().DataTableToExcel(Table, Datei))
+
+        Using Frm = OpenWizard(App, Datei)
+            ' The name is no species of the database, so it stays unmapped until the user picks one.
+            Assert.False(Frm.ValueMapping.ContainsKey(Key))
+            Frm.ValueMapping(Key) = "2001"
+            Assert.True(CBool(Run(Frm, "SaveFieldMappings", Zuordnung)))
+        End Using
+
+        Using Frm = OpenWizard(App, Datei)
+            Assert.True(CBool(Run(Frm, "LoadFieldMappings", Zuordnung)))
+            Assert.Equal("2001", Frm.ValueMapping(Key))
+            Wizard(Frm).Weiter()
+            Assert.True(Wizard(Frm).PerformFinishClick())
+            Assert.Equal(DialogResult.OK, Frm.DialogResult)
+
+            Dim Import As New clsImport_File_Beobachtungen(App) With {.ShowProgress = False, .Properties = New clsImport_File_Beobachtungen_Properties With {
+                .FieldMapping = Frm.FieldMapping, .ValueMapping = Frm.ValueMapping, .Import_DataTable = Frm.Import_DataTable,
+                .CreateOrtszuordnung = Frm.CreateOrtszuordnung, .Standard_EPSG = Frm.Standard_EPSG, .Standard_ID_Toleranz = Frm.Standard_ID_Toleranz,
+                .FieldName_X = Frm.FieldName_X, .FieldName_Y = Frm.FieldName_Y, .TableName = Frm.TableName, .ImportItemsWithoutCoords = True}}
+            App.Database.BeginTransaction()
+            Assert.Equal(NORNERIO.MultiBaseCS.Interfaces.clsEnums.eImportResult.Successful, Import.StartImport())
+        End Using
+        Assert.Equal("2", CStr(App.Database.DLookup("COUNT(*)", "tblDaten", "ID_Art=2001")))
+        Assert.Equal("Hof", App.Database.DLookup("Bemerkung", "tblDaten", "Datum='2024-05-02'"))
+    End Sub
+
+End Class

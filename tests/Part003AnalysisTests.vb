@@ -1,0 +1,48 @@
+Imports NORNERIO.MultiBaseCS.BaseClasses
+Imports NORNERIO.MultiBaseCS.Forms
+
+''' <summary>Part 003: the Auswertung module page (ctlAnalysis) in the main window.</summary>
+Public Class Part003AnalysisTests
+
+    ''' <summary>Part003NavigationTests' Start (main window on a new database) and SaveObservations (saved through the Eingabe page).</summary>
+    Private Shared Function Navigation(Name As String, Args() As Object) As Object
+        Return GetType(Part003NavigationTests).GetMethod(Name, Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).Invoke(Nothing, Args)
+    End Function
+
+    ' Job (issue 12): the Auswertung module runs one analysis - the month phenogram of the selected observations -
+    ' and shows it as a chart whose series holds one count per month.
+    <Fact>
+    Public Sub Auswertung_PhaenogrammMonat_CountsObservationsPerMonth()
+        Dim Args As Object() = {""}
+        Dim Main = CType(Navigation("Start", Args), frmMain)
+        Dim Culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Main.Show()
+            Dim Saved = CType(Navigation("SaveObservations", {Main, Args(0), 2}), List(Of String))
+
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_Auswertung)
+            Dim Page = Assert.IsType(Of ctlAnalysis)(Main.Page)
+            Page.ShowProgress = False
+            For Each GUID In Saved : Page.AddGUID(GUID) : Next
+
+            Assert.True(Page.DoAnalysis(clsEnums.eAnalysisType.Phaenogramm_Monat, 0))
+            Assert.True(Page.HasChart)
+            Assert.Equal("Phänogramm (Monat)", Page.Title)
+            Dim Series = Assert.Single(Page.ChartControl.Series)
+            Assert.Equal(Enumerable.Range(1, 12).Select(Function(m) CDbl(m)), Series.Points.Select(Function(p) p.X))
+            Assert.Equal({0, 0, 0, 0, 2, 0, 0, 0, 0, 0, 0, 0}.Select(Function(n) CDbl(n)), Series.Points.Select(Function(p) p.YValues(0)))
+
+            ' The grid's "Filtermarkierung einschalten" marks these records in the filter table, each once.
+            Dim SetFilter = GetType(ctlAnalysis).GetMethod("FiltermarkierungSet", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            SetFilter.Invoke(Page, {Saved}) : SetFilter.Invoke(Page, {Saved})
+            Dim App = Page.Application
+            Assert.Equal(2, App.NetObjects.Access.DCount(App.Database.OLEDBConnection, "*", App.Database.FilterTable, "Flag_Filter=1"))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
+End Class

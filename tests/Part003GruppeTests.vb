@@ -1,0 +1,137 @@
+Imports NORNERIO.MultiBaseCS.BaseClasses
+Imports NORNERIO.MultiBaseCS.Forms
+Imports NORNERIO.MultiBaseCS.UserControls
+Imports Npgsql
+
+''' <summary>Part 003: the Gruppenansicht module page (ctlGruppe) and its observation dialog (DevEx.frmEditGruppenbeobachtung).</summary>
+Public Class Part003GruppeTests
+
+    ''' <summary>Starts the program on a new PostgreSQL database as an administrator sets it up (see Part003NavigationTests).</summary>
+    Private Shared Function Start(ByRef Cs As String) As frmMain
+        Dim Name = "mbcs_p003g_" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Using c As New NpgsqlConnection(TestDb.ConnectionString)
+            c.Open()
+            Using cmd As New NpgsqlCommand("CREATE DATABASE " & Name, c) : cmd.ExecuteNonQuery() : End Using
+        End Using
+        Cs = New NpgsqlConnectionStringBuilder(TestDb.ConnectionString) With {.Database = Name}.ConnectionString
+        Using c As New NpgsqlConnection(Cs)
+            c.Open()
+            Using cmd As New NpgsqlCommand("CREATE TABLE MultiBaseCS (ID INT)", c) : cmd.ExecuteNonQuery() : End Using
+        End Using
+        Dim Folder = IO.Path.Combine(IO.Path.GetTempPath, Name)
+        IO.Directory.CreateDirectory(Folder)
+        IO.File.WriteAllText(IO.Path.Combine(Folder, "MultiBaseCS_Admin.ini"), "[Default]" & vbCrLf & "Verbindung Datenbank=Provider=NPGSQL;" & Cs & vbCrLf)
+        Dim Flags = {"NoSplashScreen", "NoDataBaseConnectionDialog"}
+        Using Key = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\MultiBaseCS")
+            Dim Saved = Flags.Select(Function(f) Key.GetValue(f)).ToList
+            Try
+                For Each f In Flags : Key.SetValue(f, "True") : Next
+                Dim App As New clsApplication
+                App.Version.AppPath = Folder
+                Return clsStart.StartSession(App)
+            Finally
+                For i = 0 To Flags.Length - 1
+                    If Saved(i) Is Nothing Then Key.DeleteValue(Flags(i), False) Else Key.SetValue(Flags(i), Saved(i))
+                Next
+                IO.Directory.Delete(Folder, True)
+            End Try
+        End Using
+    End Function
+
+    Private Shared Function Field(Of T As Control)(Owner As Control, Name As String) As T
+        Return CType(Owner.Controls.Find(Name, True)(0), T)
+    End Function
+
+    Private Shared Sub CallPrivate(Owner As Object, Name As String, ParamArray Args() As Object)
+        Owner.GetType.GetMethod(Name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Owner, Args)
+    End Sub
+
+    ' Job: in the Gruppenansicht page the head data of a group (observer, date, place) is entered once; each species
+    ' is then added through the group's observation dialog (set up as ctlGruppe.Beobachtung_AddNew does; loaded
+    ' as when shown, not shown here) and saved with its OK button; both rows are stored in one group.
+    <Fact>
+    Public Sub Gruppenansicht_GroupWithTwoSpecies_IsStored()
+        Dim Cs As String = ""
+        Dim Main = Start(Cs)
+        Dim Culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Dim Observer = Guid.NewGuid, Place = Guid.NewGuid
+            Using c As New NpgsqlConnection(Cs)
+                c.Open()
+                Using cmd As New NpgsqlCommand("INSERT INTO tblArten (ID_Art, GUID_Art, SystemCode, Art_Wissenschaftlich, Art_Deutsch, ID_Kategorie) VALUES (1001, @a, '1.0.0.1001', 'Hyla arborea', 'Laubfrosch', 1), (1002, @c, '1.0.0.1002', 'Bufo bufo', 'Erdkröte', 1);" &
+                                               "INSERT INTO tblBeobachter (GUID_Beobachter, ID_Beobachter, Beobachter, Flag_Visible) VALUES (@b, 7, 'Erika Muster', 1);" &
+                                               "INSERT INTO tblGeometrie (GUID_Ort, Ortsbezeichnung, Flag_Deleted, ID_Verwendung, Flag_Group, Geometrietyp) VALUES (@o, 'Teich am Wald', 0, 0, 0, 1)", c)
+                    cmd.Parameters.AddWithValue("a", Guid.NewGuid) : cmd.Parameters.AddWithValue("c", Guid.NewGuid)
+                    cmd.Parameters.AddWithValue("b", Observer) : cmd.Parameters.AddWithValue("o", Place)
+                    cmd.ExecuteNonQuery()
+                End Using
+            End Using
+            Main.Show()
+            Main.Menu_Clicked(clsEnums.eMenuConstants.cMenu_Modulauswahl_Gruppenansicht)
+            Dim Page = Assert.IsType(Of ctlGruppe)(Main.Page)
+            Dim G = Field(Of Gruppenbeobachtung)(Page, "Gruppenbeobachtung")
+            Page.Group_AddNew()
+            Field(Of NORNERIO.Standard.Controls.FilterTextBox)(G, "txtBeobachter").Value = Observer.ToString
+            Field(Of NORNERIO.Standard.Controls.Eingabe)(G, "txtDatum").Value = "01.05.2024"
+            Page.Set_GUID_Ort(Place.ToString)
+            Assert.True(G.HasData)
+            Assert.True(G.WriteDataToBeobachtung)
+            Dim App = Page.Application
+            For Each Art In {1001, 1002}
+                Using Dlg As New DevEx.frmEditGruppenbeobachtung
+                    Dlg.Application = App
+                    Dlg.InitControl()
+                    Dlg.BeobachtungGroupBasis = G.BeobachtungGroupBasis
+                    Dlg.New_ID_Kategorie = clsEnums.eKategorie.Amphibien_Reptilien
+                    Dlg.GUID_Daten = ""
+                    CallPrivate(Dlg, "LoadData", False) ' what the dialog does when shown
+                    Field(Of NORNERIO.Standard.Controls.FilterTextBox)(Dlg, "txtArt").Value = Art.ToString
+                    CallPrivate(Dlg, "FormFooter_OKButtonClick")
+                    Assert.Equal(DialogResult.OK, Dlg.DialogResult)
+                End Using
+            Next
+            Page.RefreshData()
+            Assert.Equal(2, G.GUID_Daten.Count)
+
+            Using c As New NpgsqlConnection(Cs)
+                c.Open()
+                Using cmd As New NpgsqlCommand("SELECT ID_Art, GUID_Ort, GUID_Beobachter, Datum FROM tblDaten WHERE GUID_Group = @g ORDER BY ID_Art", c)
+                    cmd.Parameters.AddWithValue("g", Guid.Parse(Page.GUID_Group))
+                    Dim Rows As New List(Of Object())
+                    Using r = cmd.ExecuteReader
+                        While r.Read : Dim v(3) As Object : r.GetValues(v) : Rows.Add(v) : End While
+                    End Using
+                    Assert.Equal({1001, 1002}, Rows.Select(Function(v) CInt(v(0))).ToArray)
+                    For Each v In Rows
+                        Assert.Equal(Place, Guid.Parse(v(1).ToString))
+                        Assert.Equal(Observer, Guid.Parse(v(2).ToString))
+                        Assert.Equal(New DateTime(2024, 5, 1), CDate(v(3)).Date)
+                    Next
+                End Using
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
+    ' Job: the ShortcutBar's "new group" command shows the Gruppenansicht page with a new, empty group.
+    <Fact>
+    Public Sub ShortcutBar_NewGroup_ShowsGruppenansichtWithNewGroup()
+        Dim Main = Start("")
+        Try
+            Main.Show()
+            Dim Command As New ToolStripMenuItem With {.Tag = CInt(clsEnums.eMenuConstants.cmd_Page_Eingabe_NewGroup)}
+            CallPrivate(Main.Navigator, "Menu_Clicked", Command, EventArgs.Empty)
+            Dim Page = Assert.IsType(Of ctlGruppe)(Main.Page)
+            Assert.Equal(ShortcutBar.eModule.Gruppenansicht, Main.Navigator.SelectedPage)
+            Assert.True(Page.Group_IsNew)
+        Finally
+            Main.Close()
+            Main.Dispose()
+        End Try
+    End Sub
+
+End Class
