@@ -291,7 +291,7 @@ Partial Public Class frmAssiHerausgabe
 
     End Sub
 
-    Private Sub cboModus_ValueChanged()
+    Private Sub cboModus_ValueChanged() Handles cboModus.ValueChanged
 
         If clsGlobalFunctions.IsNumber(cboModus.Value) Then
             ' A value that is not a number leaves the current mode and layout unchanged.
@@ -301,7 +301,7 @@ Partial Public Class frmAssiHerausgabe
 
     End Sub
 
-    Private Sub cmdMTBAdd_Click(sender As Object, e As EventArgs)
+    Private Sub cmdMTBAdd_Click(sender As Object, e As EventArgs) Handles cmdMTBAdd.Click
 
         Dim strMTB As String = ""
         Dim Item As ListViewItem
@@ -340,7 +340,7 @@ Partial Public Class frmAssiHerausgabe
 
     End Sub
 
-    Private Sub cmdMTBClear_Click(sender As Object, e As EventArgs)
+    Private Sub cmdMTBClear_Click(sender As Object, e As EventArgs) Handles cmdMTBClear.Click
 
         lstMTB.Items.Clear()
         txtMTB.Value = ""
@@ -349,7 +349,7 @@ Partial Public Class frmAssiHerausgabe
 
     End Sub
 
-    Private Sub cmdMTBDelete_Click(sender As Object, e As EventArgs)
+    Private Sub cmdMTBDelete_Click(sender As Object, e As EventArgs) Handles cmdMTBDelete.Click
 
         Dim intCounter As Integer
 
@@ -368,7 +368,7 @@ Partial Public Class frmAssiHerausgabe
 
 #Region "Page Shape"
 
-    Private Sub txtShapeFile_ButtonClick()
+    Private Sub txtShapeFile_ButtonClick() Handles txtShapeFile.ButtonClick
 
         Dim FileDialog As New OpenFileDialog
         Dim strPath As String = ""
@@ -443,20 +443,20 @@ Partial Public Class frmAssiHerausgabe
             ' Without a usable projection file, only the X centre of the extent is used to guess
             ' the system. Below 180 it is read as degrees, so a negative centre also gives WGS84.
             ' Higher values are sorted by their millions digit: a centre of 3,450,000 selects
-            ' PD_GK3_83, and 6,000,000 or more selects ETRS89_UTM33_zEN. A projected layer whose
+            ' Pulkovo zone 3, and 6,000,000 or more selects UTM 33 with zone prefix. A projected layer whose
             ' centre is below 180 would be wrongly taken as WGS84.
             If dblCenterPoint < 180 Then
                 cboEPSGFilterShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84
             ElseIf dblCenterPoint < 3000000 Then
-                cboEPSGFilterShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.PD_GK2_83
+                cboEPSGFilterShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.Gauß_Krueger_Bessel_2_Streifen
             ElseIf dblCenterPoint < 4000000 Then
-                cboEPSGFilterShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.PD_GK3_83
+                cboEPSGFilterShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.Gauß_Krueger_Pulkovo_194283_Zone_3
             ElseIf dblCenterPoint < 5000000 Then
-                cboEPSGFilterShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.PD_GK4_83
+                cboEPSGFilterShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.Gauß_Krueger_Pulkovo_194283_Zone_4
             ElseIf dblCenterPoint < 6000000 Then
-                cboEPSGFilterShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.PD_GK5_83
+                cboEPSGFilterShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.Gauß_Krueger_Pulkovo_194283_Zone_5
             Else
-                cboEPSGFilterShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.ETRS89_UTM33_zEN
+                cboEPSGFilterShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.UTM_ETRS_89_Zone_33_N_BB
             End If
         End If
 
@@ -516,7 +516,7 @@ Partial Public Class frmAssiHerausgabe
     ''' Switching between all shapes and a field/value filter changes the page that follows
     ''' Page_Shape_Datei.
     ''' </summary>
-    Private Sub optAllShapes_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub optAllShapes_CheckedChanged(sender As Object, e As EventArgs) Handles optAllShapes.CheckedChanged
         SetNextPage(Page_Shape_Datei)
     End Sub
 

@@ -932,7 +932,7 @@ Partial Class frmAssiHerausgabe
         Me.cboEPSGFilterShape.AllowedSystems = ""
         Me.cboEPSGFilterShape.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.cboEPSGFilterShape.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.DHDN_DE_GK1
+        Me.cboEPSGFilterShape.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Gauß_Krueger_Bessel_2_Streifen
         Me.cboEPSGFilterShape.IsLabelBold = False
         Me.cboEPSGFilterShape.IsLabelVisible = True
         Me.cboEPSGFilterShape.Label = "Referenzsystem:"
@@ -2200,7 +2200,7 @@ Partial Class frmAssiHerausgabe
         Me.cboEPSGExport.AllowedSystems = ""
         Me.cboEPSGExport.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.cboEPSGExport.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.DHDN_DE_GK1
+        Me.cboEPSGExport.EPSG = NORNERIO.Standard.GIS.clsCoordinateSystems.eKnownEPSGSystems.Gauß_Krueger_Bessel_2_Streifen
         Me.cboEPSGExport.IsLabelBold = False
         Me.cboEPSGExport.IsLabelVisible = True
         Me.cboEPSGExport.Label = "Referenzsystem"

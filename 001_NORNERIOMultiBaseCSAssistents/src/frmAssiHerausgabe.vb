@@ -1,6 +1,7 @@
 Imports NORNERIO.Standard
 Imports NORNERIO.Standard.Components
 Imports NORNERIO.Standard.Components.Forms
+Imports NORNERIO.Standard.Components.Forms.DevEx
 
 Imports NORNERIO.MultiBaseCS.BaseClasses
 

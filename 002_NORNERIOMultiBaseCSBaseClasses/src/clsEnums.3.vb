@@ -246,6 +246,7 @@ Partial Public Class clsEnums
         ''' <summary>The document and web editions, which offer spreadsheets only in the universal import.</summary>
         Docs = 1100
         BaseWebFX = 1200
+        Atlas_Kartierung = 1300
     End Enum
 
     ''' <summary>

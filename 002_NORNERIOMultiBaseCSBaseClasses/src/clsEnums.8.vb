@@ -158,6 +158,12 @@ Partial Public Class clsEnums
     FFH_Monitoring_Teilflaeche = 13
     FFH_Monitoring_Probeflaeche = 14
     FFH_Managementplanung = 44
+    BirdBase_Referenzort = 28
+    BirdBase_Fundort = 29
+  End Enum
+  ''' <summary>ID_Qualitaet of a place; 2 marks a checked place.</summary>
+  Public Enum eOrtsstatus
+    Kontrolliert = 2
   End Enum
 
   ''' <summary>

@@ -7,12 +7,13 @@ Partial Public Class clsFunctions
 
     ''' <summary>
     ''' WHERE condition for the rows of Table whose RingnummerText is the ring or one of its aliases
-    ''' (clsBirdBaseRingnummer.RingnummernText); matches nothing when the ring has no text.
+    ''' (clsBirdBaseRingnummer.RingnummernText); matches nothing when no ring is set or it has no text.
     ''' </summary>
     Public Function RingnummerInWhereClauseBirdBase(ByVal Ring As clsBirdBaseRingnummer, ByVal Table As String) As String
-        Dim sIn As String = Ring.RingnummernTextInSQL
+        Dim sIn As String = If(Ring Is Nothing, "", Ring.RingnummernTextInSQL)
         If sIn.Trim = "" Then Return "(1=0)"
-        Return "(UPPER(" & Table & ".RingnummerText) IN (" & sIn & "))"
+        ' The alias table keeps the ring's text in RNText.
+        Return "(UPPER(" & Table & If(Table.ToLower = "tblringnummeralias", ".RNText", ".RingnummerText") & ") IN (" & sIn & "))"
     End Function
 
 End Class

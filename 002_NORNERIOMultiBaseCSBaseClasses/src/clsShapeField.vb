@@ -30,6 +30,12 @@ Public Class clsShapeField
     Anzahlen
     AufnahmeDaten
     AufnahmeDetails
+    Wetterdaten
+    Herkunft
+    Sonderfunktion
+    NetzCode
+    VorkommenIDs
+    Bearbeitungen
   End Enum
 
   ''' <summary>

@@ -11,6 +11,7 @@ Imports Syncfusion.Pdf
 Imports NORNERIO.MultiBaseCS.Interfaces
 Imports NORNERIO.Standard.PDF
 Imports NORNERIO.MultiBaseCS.Assistents
+Imports NORNERIO.MultiBaseCS.Assistents.DevEx
 
 Partial Public Class ctlAnalysis
   Inherits System.Windows.Forms.UserControl
@@ -31,7 +32,7 @@ Partial Public Class ctlAnalysis
     ' and it equals the requested type, so a series can be added to a chart of the same analysis.
     IsVisibleChart = _App.Version.AppType > 200
     If IsVisibleChart Then
-      If AnalysisType = eAnalysisType.None Then IsVisibleChart = False
+      If AnalysisType = eAnalysisType.Nicht_Festgelegt Then IsVisibleChart = False
     End If
     If IsVisibleChart Then
       If Not AnalysisType = oAnalysisType Then IsVisibleChart = False
@@ -40,11 +41,11 @@ Partial Public Class ctlAnalysis
     Select Case oAnalysisType
       ' Jahresverteilung and Tageszeitverteilung open the same wizard as Phaenologie, with Type
       ' set to Phaenologie.
-      Case eAnalysisType.Phaenologie, eAnalysisType.Jahresverteilung, eAnalysisType.Tageszeitverteilung
+      Case eAnalysisType.Phaenogramm_Monat, eAnalysisType.Phaenogramm_Dekade, eAnalysisType.Phaenogramm_Pentade, eAnalysisType.Funde_pro_Jahr
         Dim Frm As New frmAssiAnalysis(_App)
         With Frm
           .IsVisibleChartDrawMode = IsVisibleChart
-          .Type = eAnalysisType.Phaenologie
+          .Type = eAnalysisType.Phaenogramm_Monat
           If .ShowDialog() = DialogResult.OK Then
             _DataSourceMode = .DataSourceModus
             _IsAddSerieToChart = .IsAddSerieToChart
@@ -53,36 +54,38 @@ Partial Public Class ctlAnalysis
           Return False
         End With
 
-      Case eAnalysisType.SPAAuswertung
-        Dim FrmSPA As New frmAssiAnalysisSPA(_App)
-        With FrmSPA
-          If .ShowDialog() = DialogResult.OK Then
-            _SPAIDsArten = .IDsArten
-            _GUIDs = .GUIDsOrte
-            _SPAAuswertung_Modus = .Auswertung_Modus
-            _SPAGUID_Herkunft = .GUID_Herkunft
-            Return True
-          End If
-          Return False
-        End With
-
-      Case eAnalysisType.Beobachterliste
-        Dim Frm As New frmAssiAnalysis(_App)
-        With Frm
-          .IsVisibleChartDrawMode = False
-          .Type = eAnalysisType.Beobachterliste
-          If .ShowDialog() = DialogResult.OK Then
-            _DataSourceMode = .DataSourceModus
-            Return True
-          End If
-          Return False
-        End With
-
-      Case eAnalysisType.Hoehenverbreitung
+      ' set aside: 001 frmAssiAnalysisSPA is not in the build
+'      Case eAnalysisType.SPAAuswertung
+'        Dim FrmSPA As New frmAssiAnalysisSPA(_App)
+'        With FrmSPA
+'          If .ShowDialog() = DialogResult.OK Then
+'            _SPAIDsArten = .IDsArten
+'            _GUIDs = .GUIDsOrte
+'            _SPAAuswertung_Modus = .Auswertung_Modus
+'            _SPAGUID_Herkunft = .GUID_Herkunft
+'            Return True
+'          End If
+'          Return False
+'        End With
+'
+      ' set aside: no eAnalysisType.Beobachterliste in this version
+'      Case eAnalysisType.Beobachterliste
+'        Dim Frm As New frmAssiAnalysis(_App)
+'        With Frm
+'          .IsVisibleChartDrawMode = False
+'          .Type = eAnalysisType.Beobachterliste
+'          If .ShowDialog() = DialogResult.OK Then
+'            _DataSourceMode = .DataSourceModus
+'            Return True
+'          End If
+'          Return False
+'        End With
+'
+      Case eAnalysisType.Orogramm
         Dim Frm As New frmAssiAnalysis(_App)
         With Frm
           .IsVisibleChartDrawMode = IsVisibleChart
-          .Type = eAnalysisType.Hoehenverbreitung
+          .Type = eAnalysisType.Orogramm
           If .ShowDialog() = DialogResult.OK Then
             _DataSourceMode = .DataSourceModus
             _IsAddSerieToChart = .IsAddSerieToChart
@@ -97,57 +100,61 @@ Partial Public Class ctlAnalysis
           Return False
         End With
 
-      Case eAnalysisType.Bestandsentwicklung
-        Dim Frm As New frmAssiAnalysis(_App)
-        With Frm
-          .IsVisibleChartDrawMode = IsVisibleChart
-          .Type = eAnalysisType.Bestandsentwicklung
-          If .ShowDialog() = DialogResult.OK Then
-            _DataSourceMode = .DataSourceModus
-            _IsAddSerieToChart = .IsAddSerieToChart
-            Return True
-          End If
-          Return False
-        End With
-
-      Case eAnalysisType.Nachweisentwicklung
-        Dim Frm As New frmAssiAnalysis(_App)
-        With Frm
-          .IsVisibleChartDrawMode = IsVisibleChart
-          .Type = eAnalysisType.Nachweisentwicklung
-          If .ShowDialog() = DialogResult.OK Then
-            _DataSourceMode = .DataSourceModus
-            _IsAddSerieToChart = .IsAddSerieToChart
-            Return True
-          End If
-          Return False
-        End With
-
-      Case eAnalysisType.Artenzahlentwicklung
-        Dim Frm As New frmAssiAnalysis(_App)
-        With Frm
-          .IsVisibleChartDrawMode = IsVisibleChart
-          .Type = eAnalysisType.Artenzahlentwicklung
-          If .ShowDialog() = DialogResult.OK Then
-            _DataSourceMode = .DataSourceModus
-            _IsAddSerieToChart = .IsAddSerieToChart
-            Return True
-          End If
-          Return False
-        End With
-
-      Case eAnalysisType.Artenliste
-        Dim Frm As New frmAssiAnalysis(_App)
-        With Frm
-          .IsVisibleChartDrawMode = False
-          .Type = eAnalysisType.Artenliste
-          If .ShowDialog() = DialogResult.OK Then
-            _DataSourceMode = .DataSourceModus
-            Return True
-          End If
-          Return False
-        End With
-
+      ' set aside: no eAnalysisType.Bestandsentwicklung in this version
+'      Case eAnalysisType.Bestandsentwicklung
+'        Dim Frm As New frmAssiAnalysis(_App)
+'        With Frm
+'          .IsVisibleChartDrawMode = IsVisibleChart
+'          .Type = eAnalysisType.Bestandsentwicklung
+'          If .ShowDialog() = DialogResult.OK Then
+'            _DataSourceMode = .DataSourceModus
+'            _IsAddSerieToChart = .IsAddSerieToChart
+'            Return True
+'          End If
+'          Return False
+'        End With
+'
+      ' set aside: no eAnalysisType.Nachweisentwicklung in this version
+'      Case eAnalysisType.Nachweisentwicklung
+'        Dim Frm As New frmAssiAnalysis(_App)
+'        With Frm
+'          .IsVisibleChartDrawMode = IsVisibleChart
+'          .Type = eAnalysisType.Nachweisentwicklung
+'          If .ShowDialog() = DialogResult.OK Then
+'            _DataSourceMode = .DataSourceModus
+'            _IsAddSerieToChart = .IsAddSerieToChart
+'            Return True
+'          End If
+'          Return False
+'        End With
+'
+      ' set aside: no eAnalysisType.Artenzahlentwicklung in this version
+'      Case eAnalysisType.Artenzahlentwicklung
+'        Dim Frm As New frmAssiAnalysis(_App)
+'        With Frm
+'          .IsVisibleChartDrawMode = IsVisibleChart
+'          .Type = eAnalysisType.Artenzahlentwicklung
+'          If .ShowDialog() = DialogResult.OK Then
+'            _DataSourceMode = .DataSourceModus
+'            _IsAddSerieToChart = .IsAddSerieToChart
+'            Return True
+'          End If
+'          Return False
+'        End With
+'
+      ' set aside: no eAnalysisType.Artenliste in this version
+'      Case eAnalysisType.Artenliste
+'        Dim Frm As New frmAssiAnalysis(_App)
+'        With Frm
+'          .IsVisibleChartDrawMode = False
+'          .Type = eAnalysisType.Artenliste
+'          If .ShowDialog() = DialogResult.OK Then
+'            _DataSourceMode = .DataSourceModus
+'            Return True
+'          End If
+'          Return False
+'        End With
+'
       Case eAnalysisType.Rasterfrequenz
         Dim Frm As New frmAssiAnalysis(_App)
         With Frm
@@ -200,50 +207,52 @@ Partial Public Class ctlAnalysis
           Return False
         End With
 
-      Case eAnalysisType.BiberJahresbericht
-        Dim FrmBiber As New frmAssiAnalysisBiber(_App)
-        With FrmBiber
-          .Type = eAnalysisType.BiberJahresbericht
-          If .ShowDialog() = DialogResult.OK Then
-            _Biber_Jahr = .Jahr
-            Return True
-          End If
-          Return False
-        End With
-
-      Case eAnalysisType.Gruppenliste
+      ' set aside: no eAnalysisType.BiberJahresbericht in this version
+'      Case eAnalysisType.BiberJahresbericht
+'        Dim FrmBiber As New frmAssiAnalysisBiber(_App)
+'        With FrmBiber
+'          .Type = eAnalysisType.BiberJahresbericht
+'          If .ShowDialog() = DialogResult.OK Then
+'            _Biber_Jahr = .Jahr
+'            Return True
+'          End If
+'          Return False
+'        End With
+'
+      Case eAnalysisType.GruppierteArtenliste
         Dim Frm As New frmAssiAnalysis(_App)
         With Frm
-          .Type = eAnalysisType.Gruppenliste
+          .Type = eAnalysisType.GruppierteArtenliste
           .IsVisibleChartDrawMode = False
           If .ShowDialog() = DialogResult.OK Then
             _DataSourceMode = .DataSourceModus
             _JoinSynonyme = .JoinSynonymeGroupList
-            _GroupListFields.Artengruppe = .ShowArtengruppe
-            _GroupListFields.Autor = .ShowAutor
-            _GroupListFields.Family = .ShowFamily
-            _GroupListFields.SystemCode = .ShowSystemCode
-            _GroupListFields.Beobachter = .ShowBeobachter
-            _GroupListFields.Herkunft = .ShowHerkunft
-            _GroupListFields.LetzterFund = .ShowLetzterFund
-            _GroupListFields.Nachweisjahre = .ShowNachweisjahre
-            _GroupListFields.Nachweisdaten = .ShowNachweisdaten
-            _GroupListFields.Reproduktion = .ShowReproduktion
-            _GroupListFields.Quartiertyp = .ShowQuartiertyp
-            _GroupListFields.Schutzstatus = .ShowSchutzstatus
-            _GroupListFields.SysCode = .ShowSysCode
-            _GroupListFields.Euring = .ShowEuring
-            _GroupListFields.Pullus = .ShowPullus
+            ' set aside: clsGroupList (002 clsGroupList.vb) is not in the build
+'            _GroupListFields.Artengruppe = .ShowArtengruppe
+'            _GroupListFields.Autor = .ShowAutor
+'            _GroupListFields.Family = .ShowFamily
+'            _GroupListFields.SystemCode = .ShowSystemCode
+'            _GroupListFields.Beobachter = .ShowBeobachter
+'            _GroupListFields.Herkunft = .ShowHerkunft
+'            _GroupListFields.LetzterFund = .ShowLetzterFund
+'            _GroupListFields.Nachweisjahre = .ShowNachweisjahre
+'            _GroupListFields.Nachweisdaten = .ShowNachweisdaten
+'            _GroupListFields.Reproduktion = .ShowReproduktion
+'            _GroupListFields.Quartiertyp = .ShowQuartiertyp
+'            _GroupListFields.Schutzstatus = .ShowSchutzstatus
+'            _GroupListFields.SysCode = .ShowSysCode
+'            _GroupListFields.Euring = .ShowEuring
+'            _GroupListFields.Pullus = .ShowPullus
             Return True
           End If
           Return False
         End With
 
       ' Both raster list types share one wizard configured as Rasterliste.
-      Case eAnalysisType.Rasterliste, eAnalysisType.RasterlisteErweitert
+      Case eAnalysisType.RangeListe, eAnalysisType.RangeListeJahr
         Dim Frm As New frmAssiAnalysis(_App)
         With Frm
-          .Type = eAnalysisType.Rasterliste
+          .Type = eAnalysisType.RangeListe
           .IsVisibleChartDrawMode = False
           If .ShowDialog() = DialogResult.OK Then
             _DataSourceMode = .DataSourceModus
@@ -256,10 +265,10 @@ Partial Public Class ctlAnalysis
           Return False
         End With
 
-      Case eAnalysisType.WolfNachweise
+      Case eAnalysisType.WolfNachweisarten
         Dim FrmWolf As New frmAssiAnalysisWolf(_App)
         With FrmWolf
-          .Type = eAnalysisType.WolfNachweise
+          .Type = eAnalysisType.WolfNachweisarten
           If .ShowDialog() = DialogResult.OK Then
             _DataSourceMode = .DataSourceModus
             ' Wolf filters are cleared before the checked ones are applied, so a filter switched
@@ -280,60 +289,63 @@ Partial Public Class ctlAnalysis
           Return False
         End With
 
-      Case eAnalysisType.WolfTerritorien
-        Dim FrmWolf As New frmAssiAnalysisWolf(_App)
-        With FrmWolf
-          .Type = eAnalysisType.WolfTerritorien
-          If .ShowDialog() = DialogResult.OK Then
-            _DataSourceMode = .DataSourceModus
-            _Wolf_DatumStart = Nothing
-            _Wolf_DatumEnde = Nothing
-            _Wolf_Wolfsjahr = 0
-            _Wolf_IDs_Territorium = Nothing
-            If .Filter_Datum Then
-              _Wolf_DatumStart = .Datum_Von
-              _Wolf_DatumEnde = .Datum_Bis
-            End If
-            If .Filter_Wolfsjahr Then _Wolf_Wolfsjahr = .Wolfsjahr
-            If .Filter_Territorium Then _Wolf_IDs_Territorium = .IDs_Territorium
-            Return True
-          End If
-          Return False
-        End With
-
-      Case eAnalysisType.WolfTotfunde
-        Dim FrmWolf As New frmAssiAnalysisWolf(_App)
-        With FrmWolf
-          .Type = eAnalysisType.WolfTotfunde
-          If .ShowDialog() = DialogResult.OK Then
-            _DataSourceMode = .DataSourceModus
-            _Wolf_DatumStart = Nothing
-            _Wolf_DatumEnde = Nothing
-            _Wolf_Wolfsjahr = 0
-            _Wolf_IDs_Territorium = Nothing
-            If .Filter_Datum Then
-              _Wolf_DatumStart = .Datum_Von
-              _Wolf_DatumEnde = .Datum_Bis
-            End If
-            If .Filter_Wolfsjahr Then _Wolf_Wolfsjahr = .Wolfsjahr
-            If .Filter_Territorium Then _Wolf_IDs_Territorium = .IDs_Territorium
-            Return True
-          End If
-          Return False
-        End With
-
-      Case eAnalysisType.Fundortliste
-        Dim Frm As New frmAssiAnalysis(_App)
-        With Frm
-          .IsVisibleChartDrawMode = False
-          .Type = eAnalysisType.Fundortliste
-          If .ShowDialog() = DialogResult.OK Then
-            _DataSourceMode = .DataSourceModus
-            Return True
-          End If
-          Return False
-        End With
-
+      ' set aside: no eAnalysisType.WolfTerritorien in this version
+'      Case eAnalysisType.WolfTerritorien
+'        Dim FrmWolf As New frmAssiAnalysisWolf(_App)
+'        With FrmWolf
+'          .Type = eAnalysisType.WolfTerritorien
+'          If .ShowDialog() = DialogResult.OK Then
+'            _DataSourceMode = .DataSourceModus
+'            _Wolf_DatumStart = Nothing
+'            _Wolf_DatumEnde = Nothing
+'            _Wolf_Wolfsjahr = 0
+'            _Wolf_IDs_Territorium = Nothing
+'            If .Filter_Datum Then
+'              _Wolf_DatumStart = .Datum_Von
+'              _Wolf_DatumEnde = .Datum_Bis
+'            End If
+'            If .Filter_Wolfsjahr Then _Wolf_Wolfsjahr = .Wolfsjahr
+'            If .Filter_Territorium Then _Wolf_IDs_Territorium = .IDs_Territorium
+'            Return True
+'          End If
+'          Return False
+'        End With
+'
+      ' set aside: no eAnalysisType.WolfTotfunde in this version
+'      Case eAnalysisType.WolfTotfunde
+'        Dim FrmWolf As New frmAssiAnalysisWolf(_App)
+'        With FrmWolf
+'          .Type = eAnalysisType.WolfTotfunde
+'          If .ShowDialog() = DialogResult.OK Then
+'            _DataSourceMode = .DataSourceModus
+'            _Wolf_DatumStart = Nothing
+'            _Wolf_DatumEnde = Nothing
+'            _Wolf_Wolfsjahr = 0
+'            _Wolf_IDs_Territorium = Nothing
+'            If .Filter_Datum Then
+'              _Wolf_DatumStart = .Datum_Von
+'              _Wolf_DatumEnde = .Datum_Bis
+'            End If
+'            If .Filter_Wolfsjahr Then _Wolf_Wolfsjahr = .Wolfsjahr
+'            If .Filter_Territorium Then _Wolf_IDs_Territorium = .IDs_Territorium
+'            Return True
+'          End If
+'          Return False
+'        End With
+'
+      ' set aside: no eAnalysisType.Fundortliste in this version
+'      Case eAnalysisType.Fundortliste
+'        Dim Frm As New frmAssiAnalysis(_App)
+'        With Frm
+'          .IsVisibleChartDrawMode = False
+'          .Type = eAnalysisType.Fundortliste
+'          If .ShowDialog() = DialogResult.OK Then
+'            _DataSourceMode = .DataSourceModus
+'            Return True
+'          End If
+'          Return False
+'        End With
+'
       Case Else
         ' Types without a wizard proceed at once, and no stored option is changed.
         Return True
@@ -408,11 +420,11 @@ Partial Public Class ctlAnalysis
     ' Only the SQL Server branch passes the open transaction. A DBMS value other than these three
     ' writes nothing.
     Select Case Application.Database.DBMS
-      Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.Oracle
+      Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eOracle
         Application.NetObjects.Access.OracleBulkInsert(Application.Database.OLEDBConnection, "tblKorrekturElemente", dt, Application.Database.CommandTimeOut, Nothing, 0, True)
-      Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.PostgreSQL
+      Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
         Application.NetObjects.Access.PostgreSQLBulkInsert(Application.Database.OLEDBConnection, "tblKorrekturElemente", dt, True)
-      Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLServer
+      Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLServer
         Application.NetObjects.Access.SQLBulkInsert(Application.Database.OLEDBConnection, "tblKorrekturElemente", dt, Application.Database.CommandTimeOut, Application.Database.OLEDBTransaction, 0, True)
     End Select
 #End Region
@@ -431,19 +443,21 @@ Partial Public Class ctlAnalysis
   ''' </summary>
   Public Sub CheckData_ShowReport(ByVal IsShowDetails As Boolean)
     Dim PDF As Syncfusion.Pdf.PdfDocument
-    Dim mCheck As NORNERIO.MultiBaseCS.Interfaces.clsCheck_DataPDF
+    ' set aside: 005 clsCheck_DataPDF is not in the build
+'    Dim mCheck As NORNERIO.MultiBaseCS.Interfaces.clsCheck_DataPDF
     Dim Frm As Standard.Components.Forms.DevEx.frmShowPDF
 
     Cursor.Current = Cursors.WaitCursor
-    mCheck = New clsCheck_DataPDF(Me.Application)
-    With mCheck
-      .CheckData = Me.CheckData
-      .ErrorsTable = Me.ErrorsTable
-      .ErrorsTableJoined = Me.ErrorsTableJoined
-      .IsShowJoinedData = Me.IsShowJoinedData
-      .IsShowDetails = IsShowDetails
-      PDF = .GetPDFDocument
-    End With
+    ' set aside: 005 clsCheck_DataPDF is not in the build
+'    mCheck = New clsCheck_DataPDF(Me.Application)
+'    With mCheck
+'      .CheckData = Me.CheckData
+'      .ErrorsTable = Me.ErrorsTable
+'      .ErrorsTableJoined = Me.ErrorsTableJoined
+'      .IsShowJoinedData = Me.IsShowJoinedData
+'      .IsShowDetails = IsShowDetails
+'      PDF = .GetPDFDocument
+'    End With
     ' The wait cursor is reset on this exit path as well.
     If PDF Is Nothing Then
       Cursor.Current = Cursors.Default

@@ -14,6 +14,8 @@ Partial Public Class frmMain
 
     Private Shared ReadOnly _ExportMenu As New Dictionary(Of eMenuConstants, eExportTypes) From {
         {eMenuConstants.cMenu_Export_MBCE, eExportTypes.MBCS_MultiBaseCS},
+        {eMenuConstants.cMenu_Export_Shape_ShapeFile, eExportTypes.Shape_Beobachtungen},
+        {eMenuConstants.cMenu_Export_GeoPackage, eExportTypes.GeoPackage_Beobachtungen},
         {eMenuConstants.cMenu_Export_DarwinCore, eExportTypes.DarwinCore},
         {eMenuConstants.cMenu_Export_Wolf_CSV, eExportTypes.CSV_Wolf},
         {eMenuConstants.cMenu_Export_Cloud, eExportTypes.MBCS_Cloud},
@@ -32,6 +34,8 @@ Partial Public Class frmMain
 
         Dim ExportMenu As New ToolStripMenuItem("Export")
         AddMenu(eMenuConstants.cMenu_Export_MBCE, "MultiBaseCS-Datei", ExportMenu)
+        AddMenu(eMenuConstants.cMenu_Export_Shape_ShapeFile, "Shape-Datei", ExportMenu)
+        AddMenu(eMenuConstants.cMenu_Export_GeoPackage, "GeoPackage", ExportMenu)
         AddMenu(eMenuConstants.cMenu_Export_DarwinCore, "Darwin Core-Archiv", ExportMenu)
         AddMenu(eMenuConstants.cMenu_Export_Wolf_CSV, "CSV-Datei, Wolf", ExportMenu)
         AddMenu(eMenuConstants.cMenu_Export_Cloud, "MultiBaseCS-Cloud", ExportMenu)
@@ -39,6 +43,7 @@ Partial Public Class frmMain
         AddMenu(eMenuConstants.cMenu_Export_REST_InSax, "Webservice, Insekten-Portale", ExportMenu)
         AddMenu(eMenuConstants.cMenu_Export_REST_Werbeo, "Webservice, Werbeo", ExportMenu)
         AddMenu(eMenuConstants.cMenu_Export_REST_Coleoweb, "Webservice, Coleoweb", ExportMenu)
+        AddMenu(eMenuConstants.cMenu_Export_Herausgabeassistent, "Herausgabeassistent", ExportMenu)
         _Menu.Items.Add(ExportMenu)
     End Sub
 
@@ -50,6 +55,10 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub ExportMenu_Clicked(MenuItem As eMenuConstants)
+        If MenuItem = eMenuConstants.cMenu_Export_Herausgabeassistent Then
+            Call New Interfaces.clsHerausgabe(_App).Start()
+            Exit Sub
+        End If
         If Not _ExportMenu.ContainsKey(MenuItem) Then Exit Sub
         Dim Export As New Interfaces.clsExport With {.Application = _App, .Type = _ExportMenu(MenuItem)}
         If Export.ShowAssistent() Then Export.StartExport()

@@ -23,7 +23,9 @@ Partial Public Class frmMain
         {eMenuConstants.cMenu_Modulauswahl_Liste, ShortcutBar.eModule.Liste},
         {eMenuConstants.cMenu_Modulauswahl_Stammdaten, ShortcutBar.eModule.Stammdaten},
         {eMenuConstants.cMenu_Modulauswahl_Erweiterungen, ShortcutBar.eModule.Erweiterungen},
-        {eMenuConstants.cMenu_Modulauswahl_WebTileKarte, ShortcutBar.eModule.WebTileKarte}}
+        {eMenuConstants.cMenu_Modulauswahl_WebTileKarte, ShortcutBar.eModule.WebTileKarte},
+        {eMenuConstants.cMenu_Modulauswahl_BirdBase, ShortcutBar.eModule.BirdBase},
+        {eMenuConstants.cMenu_Modulauswahl_BatBase, ShortcutBar.eModule.BatBase}}
 
     Public ReadOnly Property Navigator As ShortcutBar
         Get
@@ -109,6 +111,10 @@ Partial Public Class frmMain
                 Dim Regionen As New ctlRegionen With {.Application = _App}
                 Regionen.Init()
                 Return Regionen
+            Case ShortcutBar.eModule.BirdBase
+                Return New BirdBase.ctlBirdBase With {.Application = _App}
+            Case ShortcutBar.eModule.BatBase
+                Return New BatBase.ctlBatBase With {.Application = _App}
             Case ShortcutBar.eModule.Erweiterungen
                 Return New ctlZusatzmodule With {.Application = _App}
         End Select

@@ -361,49 +361,49 @@ Partial Public Class clsExport
 
                 ' Shape and GeoPackage both report through _Export_Shape_Beobachtungen, so that
                 ' exporter must be set for either type.
-                ' set aside: clsExport_Shape_Beobachtungen not in the build: Case clsEnums.eExportTypes.Shape_Beobachtungen, clsEnums.eExportTypes.GeoPackage_Beobachtungen
-                    ' dr = dt.Rows.Add()
-                    ' With dr
-                        ' .Item("Eigenschaft") = "zu verarbeitende Elemente"
-                        ' .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Shape_Beobachtungen.NumToWork)
-                    ' End With
-                    ' dr = dt.Rows.Add()
-                    ' With dr
-                        ' .Item("Eigenschaft") = "exportierte Elemente"
-                        ' .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Shape_Beobachtungen.NumWorkDone)
-                    ' End With
-                    ' dr = dt.Rows.Add()
-                    ' With dr
-                        ' ' Shape and GeoPackage show no derived skipped total. Instead, each skip
-                        ' ' reason and each coordinate adjustment is listed from its own counter.
-                        ' .Item("Eigenschaft") = "Übersprungene Elemente (Verwendung)"
-                        ' .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Shape_Beobachtungen.NumNoUsage)
-                    ' End With
-                    ' dr = dt.Rows.Add()
-                    ' With dr
-                        ' .Item("Eigenschaft") = "Übersprungene Elemente (keine Koordinate)"
-                        ' .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Shape_Beobachtungen.NumNoCoordinates)
-                    ' End With
-                    ' dr = dt.Rows.Add()
-                    ' With dr
-                        ' .Item("Eigenschaft") = "Übersprungene Elemente (keine ausreichende Genauigkeit)"
-                        ' .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Shape_Beobachtungen.NumNoEnoughToleranz)
-                    ' End With
-                    ' dr = dt.Rows.Add()
-                    ' With dr
-                        ' .Item("Eigenschaft") = "Übersprungene Elemente (konnten nicht projiziert werden)"
-                        ' .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Shape_Beobachtungen.NumNoReproject)
-                    ' End With
-                    ' dr = dt.Rows.Add()
-                    ' With dr
-                        ' .Item("Eigenschaft") = "Angepasste Koordinate (keine ausreichende Genauigkeit)"
-                        ' .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Shape_Beobachtungen.NumUseToleranz)
-                    ' End With
-                    ' dr = dt.Rows.Add()
-                    ' With dr
-                        ' .Item("Eigenschaft") = "Angepasste Koordinate (Herausgabegenauigkeit)"
-                        ' .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Shape_Beobachtungen.NumUseHerausgabe)
-                    ' End With
+                Case clsEnums.eExportTypes.Shape_Beobachtungen, clsEnums.eExportTypes.GeoPackage_Beobachtungen
+                    dr = dt.Rows.Add()
+                    With dr
+                        .Item("Eigenschaft") = "zu verarbeitende Elemente"
+                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Shape_Beobachtungen.NumToWork)
+                    End With
+                    dr = dt.Rows.Add()
+                    With dr
+                        .Item("Eigenschaft") = "exportierte Elemente"
+                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Shape_Beobachtungen.NumWorkDone)
+                    End With
+                    dr = dt.Rows.Add()
+                    With dr
+                        ' Shape and GeoPackage show no derived skipped total. Instead, each skip
+                        ' reason and each coordinate adjustment is listed from its own counter.
+                        .Item("Eigenschaft") = "Übersprungene Elemente (Verwendung)"
+                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Shape_Beobachtungen.NumNoUsage)
+                    End With
+                    dr = dt.Rows.Add()
+                    With dr
+                        .Item("Eigenschaft") = "Übersprungene Elemente (keine Koordinate)"
+                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Shape_Beobachtungen.NumNoCoordinates)
+                    End With
+                    dr = dt.Rows.Add()
+                    With dr
+                        .Item("Eigenschaft") = "Übersprungene Elemente (keine ausreichende Genauigkeit)"
+                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Shape_Beobachtungen.NumNoEnoughToleranz)
+                    End With
+                    dr = dt.Rows.Add()
+                    With dr
+                        .Item("Eigenschaft") = "Übersprungene Elemente (konnten nicht projiziert werden)"
+                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Shape_Beobachtungen.NumNoReproject)
+                    End With
+                    dr = dt.Rows.Add()
+                    With dr
+                        .Item("Eigenschaft") = "Angepasste Koordinate (keine ausreichende Genauigkeit)"
+                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Shape_Beobachtungen.NumUseToleranz)
+                    End With
+                    dr = dt.Rows.Add()
+                    With dr
+                        .Item("Eigenschaft") = "Angepasste Koordinate (Herausgabegenauigkeit)"
+                        .Item("Wert") = clsGlobalFunctions.FormatTausendertrennzeichen(_Export_Shape_Beobachtungen.NumUseHerausgabe)
+                    End With
 
                 ' Excel reports the same rows as Shape minus the no-coordinate and both tolerance
                 ' rows. MDB below follows the same layout.

@@ -47,12 +47,12 @@ Partial Public Class clsExport
 					If _Export_FlorWin Is Nothing Then Return eExportState.NoWork Else Return _Export_FlorWin.WorkState
 				' set aside: clsExport_MBFiles not in the build: Case eExportTypes.MBFiles
 					' If _Export_MBFiles Is Nothing Then Return eExportState.NoWork Else Return _Export_MBFiles.WorkState
-				' set aside: clsExport_Shape_Beobachtungen not in the build: Case eExportTypes.Shape_Beobachtungen
-					' If _Export_Shape_Beobachtungen Is Nothing Then Return eExportState.NoWork Else Return _Export_Shape_Beobachtungen.WorkState
+				Case eExportTypes.Shape_Beobachtungen
+					If _Export_Shape_Beobachtungen Is Nothing Then Return eExportState.NoWork Else Return _Export_Shape_Beobachtungen.WorkState
 				' The EPSG25833 variant reads the same _Export_Shape_Beobachtungen instance as
 				' Shape_Beobachtungen. The two types cannot hold separate states at the same
 				' time. The same holds for the two Shape_Orte types further down.
-				' set aside: clsExport_Shape_Beobachtungen not in the build: Case eExportTypes.Shape_Beobachtungen_EPSG25833
+				' set aside: eExportTypes declares no Shape_Beobachtungen_EPSG25833 (format of another version): Case eExportTypes.Shape_Beobachtungen_EPSG25833
 					' If _Export_Shape_Beobachtungen Is Nothing Then Return eExportState.NoWork Else Return _Export_Shape_Beobachtungen.WorkState
 				' set aside: clsExport_Shape_Orte not in the build: Case eExportTypes.Shape_Orte
 					' If _Export_Shape_Orte Is Nothing Then Return eExportState.NoWork Else Return _Export_Shape_Orte.WorkState
@@ -166,9 +166,9 @@ Partial Public Class clsExport
 					If _Export_FlorWin IsNot Nothing Then _Export_FlorWin.WorkState = value
 				' set aside: clsExport_MBFiles not in the build: Case eExportTypes.MBFiles
 					' If _Export_MBFiles IsNot Nothing Then _Export_MBFiles.WorkState = value
-				' set aside: clsExport_Shape_Beobachtungen not in the build: Case eExportTypes.Shape_Beobachtungen
-					' If _Export_Shape_Beobachtungen IsNot Nothing Then _Export_Shape_Beobachtungen.WorkState = value
-				' set aside: clsExport_Shape_Beobachtungen not in the build: Case eExportTypes.Shape_Beobachtungen_EPSG25833
+				Case eExportTypes.Shape_Beobachtungen
+					If _Export_Shape_Beobachtungen IsNot Nothing Then _Export_Shape_Beobachtungen.WorkState = value
+				' set aside: eExportTypes declares no Shape_Beobachtungen_EPSG25833 (format of another version): Case eExportTypes.Shape_Beobachtungen_EPSG25833
 					' If _Export_Shape_Beobachtungen IsNot Nothing Then _Export_Shape_Beobachtungen.WorkState = value
 				' set aside: clsExport_Shape_Orte not in the build: Case eExportTypes.Shape_Orte
 					' If _Export_Shape_Orte IsNot Nothing Then _Export_Shape_Orte.WorkState = value
@@ -273,9 +273,9 @@ Partial Public Class clsExport
 					If _Export_FlorWin Is Nothing Then Return 0 Else Return _Export_FlorWin.NumToWork
 				' set aside: clsExport_MBFiles not in the build: Case eExportTypes.MBFiles
 					' If _Export_MBFiles Is Nothing Then Return 0 Else Return _Export_MBFiles.NumToWork
-				' set aside: clsExport_Shape_Beobachtungen not in the build: Case eExportTypes.Shape_Beobachtungen
-					' If _Export_Shape_Beobachtungen Is Nothing Then Return 0 Else Return _Export_Shape_Beobachtungen.NumToWork
-				' set aside: clsExport_Shape_Beobachtungen not in the build: Case eExportTypes.Shape_Beobachtungen_EPSG25833
+				Case eExportTypes.Shape_Beobachtungen
+					If _Export_Shape_Beobachtungen Is Nothing Then Return 0 Else Return _Export_Shape_Beobachtungen.NumToWork
+				' set aside: eExportTypes declares no Shape_Beobachtungen_EPSG25833 (format of another version): Case eExportTypes.Shape_Beobachtungen_EPSG25833
 					' If _Export_Shape_Beobachtungen Is Nothing Then Return 0 Else Return _Export_Shape_Beobachtungen.NumToWork
 				' set aside: clsExport_Shape_Orte not in the build: Case eExportTypes.Shape_Orte
 					' If _Export_Shape_Orte Is Nothing Then Return 0 Else Return _Export_Shape_Orte.NumToWork

@@ -61,13 +61,13 @@ Partial Public Class clsExport
                     ' If _Export_MBFiles Is Nothing = True Then Return 0
                     ' Return _Export_MBFiles.NumWorkDone
 
-                ' set aside: clsExport_Shape_Beobachtungen not in the build: Case clsEnums.eExportTypes.Shape_Beobachtungen
-                    ' If _Export_Shape_Beobachtungen Is Nothing = True Then Return 0
-                    ' Return _Export_Shape_Beobachtungen.NumWorkDone
+                Case clsEnums.eExportTypes.Shape_Beobachtungen
+                    If _Export_Shape_Beobachtungen Is Nothing = True Then Return 0
+                    Return _Export_Shape_Beobachtungen.NumWorkDone
 
                 ' The Bewertung variant reads the same observation shape exporter as
                 ' Shape_Beobachtungen.
-                ' set aside: clsExport_Shape_Beobachtungen not in the build: Case clsEnums.eExportTypes.Shape_Beobachtungen_Bewertung
+                ' set aside: eExportTypes declares no Shape_Beobachtungen_Bewertung (format of another version): Case clsEnums.eExportTypes.Shape_Beobachtungen_Bewertung
                     ' If _Export_Shape_Beobachtungen Is Nothing = True Then Return 0
                     ' Return _Export_Shape_Beobachtungen.NumWorkDone
 
@@ -559,14 +559,14 @@ Partial Public Class clsExport
     End Property
 
 
-    ' set aside: clsExport_Shape_Beobachtungen_Properties not in the build: Public Property Properties_Export_Shape_Beobachtungen() As clsExport_Shape_Beobachtungen_Properties
-        ' Get
-            ' Return _Properties_Export_Shape_Beobachtungen
-        ' End Get
-        ' Set(ByVal value As clsExport_Shape_Beobachtungen_Properties)
-            ' _Properties_Export_Shape_Beobachtungen = value
-        ' End Set
-    ' End Property
+    Public Property Properties_Export_Shape_Beobachtungen() As clsExport_Shape_Beobachtungen_Properties
+        Get
+            Return _Properties_Export_Shape_Beobachtungen
+        End Get
+        Set(ByVal value As clsExport_Shape_Beobachtungen_Properties)
+            _Properties_Export_Shape_Beobachtungen = value
+        End Set
+    End Property
 
     ' set aside: clsExport_Shape_Raster_Properties not in the build: Public Property Properties_Export_Shape_Raster() As clsExport_Shape_Raster_Properties
         ' Get

@@ -408,62 +408,62 @@ Partial Public Class clsExport
 
                 Return False
 
-            ' set aside: clsExport_Shape_Beobachtungen_Properties, frmAssiExportShape not in the build: Case clsEnums.eExportTypes.Shape_Beobachtungen, clsEnums.eExportTypes.GeoPackage_Beobachtungen
+            Case clsEnums.eExportTypes.Shape_Beobachtungen, clsEnums.eExportTypes.GeoPackage_Beobachtungen
 
-                ' ' The field list is rebuilt from scratch on every call, before the dialog
-                ' ' opens. A list edited in an earlier run is therefore not carried over, and
-                ' ' the new list replaces the old one even if the user cancels. All flags are
-                ' ' assigned before Init is called.
-                ' _Properties_Export_Shape_Beobachtungen.ShapeFieldList = New clsShapeFieldList(_App)
-                ' With _Properties_Export_Shape_Beobachtungen.ShapeFieldList
-                    ' .FieldListType = clsShapeFieldList.eFieldListType.Beobachtungen
-                    ' .IsInsertOrtsDetails = True
-                    ' .IsInsertShapeData = True
-                    ' .IsInsertDetails = True
-                    ' .IsInsertMonitoringDaten = True
-                    ' .IsInsertAnzahlen = True
-                    ' .IsInsertArtenDetails = True
-                    ' .IsInsertAufnahmeDaten = True
-                    ' .IsInsertAufnahmeDetails = True
-                    ' .UseForAllGUIDs = True
-                    ' .Init()
-                ' End With
-
-
-                ' Dim f As New frmAssiExportShape(_App)
-                ' With f
-
-                    ' ' Both shape types share the same settings object and field list; only the
-                    ' ' wizard's mode differs.
-                    ' Select Case _Type
-                        ' Case clsEnums.eExportTypes.GeoPackage_Beobachtungen
-                            ' .Type = frmAssiExportShape.eExportAssiType.Shape_RaumBeo_Beobachtungen
-                        ' Case Else
-                            ' .Type = frmAssiExportShape.eExportAssiType.Shape_Beobachtungen
-                    ' End Select
+                ' The field list is rebuilt from scratch on every call, before the dialog
+                ' opens. A list edited in an earlier run is therefore not carried over, and
+                ' the new list replaces the old one even if the user cancels. All flags are
+                ' assigned before Init is called.
+                _Properties_Export_Shape_Beobachtungen.ShapeFieldList = New clsShapeFieldList(_App)
+                With _Properties_Export_Shape_Beobachtungen.ShapeFieldList
+                    .FieldListType = clsShapeFieldList.eFieldListType.Beobachtungen
+                    .IsInsertOrtsDetails = True
+                    .IsInsertShapeData = True
+                    .IsInsertDetails = True
+                    .IsInsertMonitoringDaten = True
+                    .IsInsertAnzahlen = True
+                    .IsInsertArtenDetails = True
+                    .IsInsertAufnahmeDaten = True
+                    .IsInsertAufnahmeDetails = True
+                    .UseForAllGUIDs = True
+                    .Init()
+                End With
 
 
-                    ' .ShapeFieldList = _Properties_Export_Shape_Beobachtungen.ShapeFieldList
+                Dim f As New Assistents.DevEx.frmAssiExportShape(_App)
+                With f
 
-                    ' If .ShowDialog = DialogResult.OK Then
-                        ' ' The list is read back from the dialog, so the stored list is
-                        ' ' whatever object the dialog holds after OK.
-                        ' _Properties_Export_Shape_Beobachtungen.ShapeFieldList = .ShapeFieldList
-                        ' _Properties_Export_Shape_Beobachtungen.IsUseHerausgabe = .IsUseHerausgabe
-                        ' _Properties_Export_Shape_Beobachtungen.IsUseVerwendung = .IsUseVerwendung
-                        ' _Properties_Export_Shape_Beobachtungen.IsExportBehoerdenintern = .IsExportBehoerdenintern
-                        ' _Properties_Export_Shape_Beobachtungen.Genauigkeit = .RasterGenauigkeit
-                        ' _Properties_Export_Shape_Beobachtungen.FehlendeGenauigkeit = .RasterFehlendeGenauigkeit
-                        ' _Properties_Export_Shape_Beobachtungen.Geopackage_LayerName = .Layername
-                        ' _Properties_Export_Shape_Beobachtungen.AddWorkerItems = .AddWorkerItems
-                        ' _FileName = .ShapeFile
-                        ' _EPSG = .EPSG
-                        ' _DataSourceMode = .DataSourceModus
-                        ' Return True
-                    ' End If
-                ' End With
+                    ' Both shape types share the same settings object and field list; only the
+                    ' wizard's mode differs.
+                    Select Case _Type
+                        Case clsEnums.eExportTypes.GeoPackage_Beobachtungen
+                            .Type = Assistents.DevEx.frmAssiExportShape.eExportAssiType.GeoPackage_Beobachtungen
+                        Case Else
+                            .Type = Assistents.DevEx.frmAssiExportShape.eExportAssiType.Shape_Beobachtungen
+                    End Select
 
-                ' Return False
+
+                    .ShapeFieldList = _Properties_Export_Shape_Beobachtungen.ShapeFieldList
+
+                    If .ShowDialog = DialogResult.OK Then
+                        ' The list is read back from the dialog, so the stored list is
+                        ' whatever object the dialog holds after OK.
+                        _Properties_Export_Shape_Beobachtungen.ShapeFieldList = .ShapeFieldList
+                        _Properties_Export_Shape_Beobachtungen.IsUseHerausgabe = .IsUseHerausgabe
+                        _Properties_Export_Shape_Beobachtungen.IsUseVerwendung = .IsUseVerwendung
+                        _Properties_Export_Shape_Beobachtungen.IsExportBehoerdenintern = .IsExportBehoerdenintern
+                        _Properties_Export_Shape_Beobachtungen.Genauigkeit = .RasterGenauigkeit
+                        _Properties_Export_Shape_Beobachtungen.FehlendeGenauigkeit = .RasterFehlendeGenauigkeit
+                        _Properties_Export_Shape_Beobachtungen.Geopackage_LayerName = .Layername
+                        _Properties_Export_Shape_Beobachtungen.AddWorkerItems = .AddWorkerItems
+                        _FileName = .ShapeFile
+                        _EPSG = .EPSG
+                        _DataSourceMode = .DataSourceModus
+                        Return True
+                    End If
+                End With
+
+                Return False
 
             ' set aside: frmAssiExportShape not in the build: Case clsEnums.eExportTypes.Excel_Beobachtungen
 

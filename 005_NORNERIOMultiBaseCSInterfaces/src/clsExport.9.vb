@@ -459,11 +459,11 @@ Partial Public Class clsExport
 				Case BaseClasses.clsEnums.eExportTypes.Shape_BatBase
 					_App.AddLog(LogAction, "Export gestartet: Shape-Datei (BatBase, " & _Observations.Count & " Beobachtungen)", "Exportdatei: " & _FileName, -1, -1)
 				'------------------------------------------------------------------------
-				' set aside: eExportTypes declares no klsSHP_Einzelort (format of another version): Case BaseClasses.clsEnums.eExportTypes.klsSHP_Einzelort
-					' _App.AddLog(LogAction, "Export gestartet: Shape-Datei (" & _Observations.Count & " Beobachtungen)", "Exportdatei: " & _FileName, -1, -1)
+				Case BaseClasses.clsEnums.eExportTypes.Shape_Beobachtungen
+					_App.AddLog(LogAction, "Export gestartet: Shape-Datei (" & _Observations.Count & " Beobachtungen)", "Exportdatei: " & _FileName, -1, -1)
 				'------------------------------------------------------------------------
-				' set aside: clsExport_Shape_Beobachtungen_Properties not in the build: Case BaseClasses.clsEnums.eExportTypes.klsSHP_Einzelort_NG
-					' _App.AddLog(LogAction, "Export gestartet: Geopackage (" & _Observations.Count & " Beobachtungen)", "Exportdatei: " & _FileName & ", Layername: " & _Properties_Export_Shape_Beobachtungen.Geopackage_LayerName, -1, -1)
+				Case BaseClasses.clsEnums.eExportTypes.GeoPackage_Beobachtungen
+					_App.AddLog(LogAction, "Export gestartet: Geopackage (" & _Observations.Count & " Beobachtungen)", "Exportdatei: " & _FileName & ", Layername: " & _Properties_Export_Shape_Beobachtungen.Geopackage_LayerName, -1, -1)
 				'------------------------------------------------------------------------
 				Case BaseClasses.clsEnums.eExportTypes.Shape_Orte
 					_App.AddLog(LogAction, "Export gestartet: Geopackage (Orte und Gebiete, " & _Places.Count & " Orte)", "Exportdatei: " & _FileName & ", Layername: " & _Properties_Export_Shape_Orte.Geopackage_LayerName, -1, -1)
@@ -1104,23 +1104,23 @@ Partial Public Class clsExport
 					End With
 
 				' Point shape files and Geopackage observation exports share one exporter.
-				' set aside: clsExport_Shape_Beobachtungen, clsExport_Shape_Beobachtungen_Properties not in the build: Case BaseClasses.clsEnums.eExportTypes.klsSHP_Einzelort, BaseClasses.clsEnums.eExportTypes.klsSHP_Einzelort_NG
-					' _Export_Shape_Beobachtungen = New clsExport_Shape_Beobachtungen(_App)
-					' With _Export_Shape_Beobachtungen
-						' .Observations = _Observations
-						' .FileName = _FileName
-						' .Properties = _Properties_Export_Shape_Beobachtungen
-						' .EPSG = _EPSG
-						' .ShowProgress = _ShowProgress
-						' .GUID_Export = _Export.GUID_Export
+				Case BaseClasses.clsEnums.eExportTypes.Shape_Beobachtungen, BaseClasses.clsEnums.eExportTypes.GeoPackage_Beobachtungen
+					_Export_Shape_Beobachtungen = New clsExport_Shape_Beobachtungen(_App)
+					With _Export_Shape_Beobachtungen
+						.Observations = _Observations
+						.FileName = _FileName
+						.Properties = _Properties_Export_Shape_Beobachtungen
+						.EPSG = _EPSG
+						.ShowProgress = _ShowProgress
+						.GUID_Export = _Export.GUID_Export
 
-						' If Not .StartExport Then
-							' _App.BusyEnd("Export")
-							' Return False
-						' Else
-							' Return .DoExport(sError)
-						' End If
-					' End With
+						If Not .StartExport Then
+							_App.BusyEnd("Export")
+							Return False
+						Else
+							Return .DoExport(sError)
+						End If
+					End With
 				' The Geopackage and the older shape export of places share one exporter.
 				' set aside: clsExport_Shape_Orte not in the build: Case BaseClasses.clsEnums.eExportTypes.klsSHP_Orte_und_Gebiete,
 					 ' BaseClasses.clsEnums.eExportTypes.klsSHP_Orte_und_Gebiete_alt

@@ -51,7 +51,7 @@ Partial Public Class clsExport
     ''' before a worker exists. Values persist across exports run on the same instance.
     ''' </summary>
     Private _Properties_Export_Shape_Orte As clsExport_Shape_Orte_Properties = New clsExport_Shape_Orte_Properties
-    ' set aside: clsExport_Shape_Beobachtungen_Properties not in the build: Private _Properties_Export_Shape_Beobachtungen As clsExport_Shape_Beobachtungen_Properties = New clsExport_Shape_Beobachtungen_Properties
+    Private _Properties_Export_Shape_Beobachtungen As clsExport_Shape_Beobachtungen_Properties = New clsExport_Shape_Beobachtungen_Properties
     ' set aside: clsExport_Shape_Raster_Properties not in the build: Private _Properties_Export_Shape_Raster As clsExport_Shape_Raster_Properties = New clsExport_Shape_Raster_Properties
     Private _Properties_Export_Shape_Orte_Transponiert As clsExport_Shape_Orte_Transponiert_Properties = New clsExport_Shape_Orte_Transponiert_Properties
     Private _Properties_Export_XML_Monitoring_Art As clsExport_XML_BFN_Monitoring_Art_Properties = New clsExport_XML_BFN_Monitoring_Art_Properties
@@ -99,7 +99,7 @@ Partial Public Class clsExport
     ''' </summary>
     Private WithEvents _Export_FlorWin As clsExport_FlorWin
     ' set aside: clsExport_MBFiles not in the build: Private WithEvents _Export_MBFiles As clsExport_MBFiles
-    ' set aside: clsExport_Shape_Beobachtungen not in the build: Private WithEvents _Export_Shape_Beobachtungen As clsExport_Shape_Beobachtungen
+    Private WithEvents _Export_Shape_Beobachtungen As clsExport_Shape_Beobachtungen
     ' set aside: clsExport_Shape_Orte not in the build: Private WithEvents _Export_Shape_Orte As clsExport_Shape_Orte
     ' set aside: clsExport_Shape_Raster not in the build: Private WithEvents _Export_Shape_Raster As clsExport_Shape_Raster
     Private WithEvents _Export_FloraMV As clsExport_FloraMV

@@ -33,7 +33,7 @@ Friend Class clsExport_Shape_Beobachtungen
 	Private _GeoPackage As clsGeoPackage = Nothing
 	Private _FileName As String = ""
 	Private _FeatureSet_Points As FeatureSet = Nothing
-	Private _DatasetType As clsBeobachtungen.eDatasetTyp = clsBeobachtungen.eDatasetTyp.shapeExportBeobachtungen
+	Private _DatasetType As clsBeobachtungen.eDatasetTyp = clsBeobachtungen.eDatasetTyp.tblDatenWithJoins
 	Private _GUID_Export As String = ""
 	Private _NumToWork As Integer = 0
 	Private _NumWorkDone As Integer = 0
@@ -370,7 +370,7 @@ Friend Class clsExport_Shape_Beobachtungen
 			End If
 
 			If File.Exists(sTempFileName) = True Then
-				clsFunctions.MoveShapeFile(sTempFileName, sFileName)
+				Standard.GIS.clsFunctions.MoveShapeFile(sTempFileName, sFileName)
 			End If
 		Else
 			oFeatureSet.SaveAs(sFileName, True)
@@ -393,7 +393,7 @@ Friend Class clsExport_Shape_Beobachtungen
 
 		If DeleteFile Then
 			If File.Exists(sFileName) = True Then
-				clsFunctions.DeleteShapeFile(sFileName)
+				Standard.GIS.clsFunctions.DeleteShapeFile(sFileName)
 			End If
 		End If
 
@@ -425,25 +425,25 @@ Friend Class clsExport_Shape_Beobachtungen
 
 		Properties.ShapeFieldList.RefreshFieldNames()
 
-		_DatasetType = clsBeobachtungen.eDatasetTyp.shapeExportBeobachtungen
+		_DatasetType = clsBeobachtungen.eDatasetTyp.tblDatenWithJoins
 
 		Dim iLoop As Integer
 		For iLoop = 0 To Properties.ShapeFieldList.Count - 1
 			' Only standard or visible fields get a column. The fill loop in
 			' AddDatasetToFeatureSet applies the same filter for the Daten-like sources.
-			If Properties.ShapeFieldList(iLoop).IsStandardField = True OrElse Properties.ShapeFieldList(iLoop).IsVisible = True Then
+			If Properties.ShapeFieldList.Item(iLoop).IsStandardField = True OrElse Properties.ShapeFieldList.Item(iLoop).IsVisible = True Then
 				' Any Aufnahme field or an xCenter/yCenter field needs the shapeImportIDs
 				' dataset, which carries the extra columns read later.
-				If Properties.ShapeFieldList(iLoop).DataSourceType = clsShapeField.eDataSourceType.Aufnahme Then
-					_DatasetType = clsBeobachtungen.eDatasetTyp.shapeImportIDs
+				If Properties.ShapeFieldList.Item(iLoop).DataSourceType = clsShapeField.eDataSourceType.AufnahmeDaten Then
+					_DatasetType = clsBeobachtungen.eDatasetTyp.tblDatenWithJoinsAndOrtsdaten
 				End If
 
-				If Properties.ShapeFieldList(iLoop).DataSourceType = clsShapeField.eDataSourceType.ShapeExport Then
-					If Properties.ShapeFieldList(iLoop).FieldName.Trim.ToLower = "xCenter".Trim.ToLower Then
-						_DatasetType = clsBeobachtungen.eDatasetTyp.shapeImportIDs
+				If Properties.ShapeFieldList.Item(iLoop).DataSourceType = clsShapeField.eDataSourceType.OtherData Then
+					If Properties.ShapeFieldList.Item(iLoop).FieldName.Trim.ToLower = "xCenter".Trim.ToLower Then
+						_DatasetType = clsBeobachtungen.eDatasetTyp.tblDatenWithJoinsAndOrtsdaten
 					End If
-					If Properties.ShapeFieldList(iLoop).FieldName.Trim.ToLower = "yCenter".Trim.ToLower Then
-						_DatasetType = clsBeobachtungen.eDatasetTyp.shapeImportIDs
+					If Properties.ShapeFieldList.Item(iLoop).FieldName.Trim.ToLower = "yCenter".Trim.ToLower Then
+						_DatasetType = clsBeobachtungen.eDatasetTyp.tblDatenWithJoinsAndOrtsdaten
 					End If
 				End If
 
@@ -451,14 +451,14 @@ Friend Class clsExport_Shape_Beobachtungen
 				' loop uses DataColumnFieldName or ShapeFieldName to match.
 				Select Case Path.GetExtension(FileName).Trim.ToLower
 					Case ".gpkg"
-						_FeatureSet_Points.DataTable.Columns.Add(Properties.ShapeFieldList(iLoop).DataTableColumn(""))
+						_FeatureSet_Points.DataTable.Columns.Add(Properties.ShapeFieldList.Item(iLoop).DataTableColumn(""))
 					Case Else
-						_FeatureSet_Points.DataTable.Columns.Add(Properties.ShapeFieldList(iLoop).ShapeField(""))
+						_FeatureSet_Points.DataTable.Columns.Add(Properties.ShapeFieldList.Item(iLoop).ShapeField(""))
 				End Select
 
 				' These flags tell CheckDatasetRasters which raster columns the dataset must
 				' contain before rows are read.
-				Select Case Properties.ShapeFieldList(iLoop).FieldName.Trim.ToLower
+				Select Case Properties.ShapeFieldList.Item(iLoop).FieldName.Trim.ToLower
 					'' Raster checken
 					Case "LAEACellCode".ToLower, "LAEACellName".ToLower, "LAEARaster".ToLower
 						_Check_LAEA = True
@@ -720,9 +720,9 @@ Friend Class clsExport_Shape_Beobachtungen
 						' The place geometry is read only when AddFieldsToFeatureSet switched
 						' the dataset type because an xCenter or yCenter field is present. It
 						' is projected to EPSG so it matches the point.
-						If _DatasetType = clsBeobachtungen.eDatasetTyp.shapeImportIDs Then
+						If _DatasetType = clsBeobachtungen.eDatasetTyp.tblDatenWithJoinsAndOrtsdaten Then
 							If NZ(oDataRow("Ort_WKB"), "").ToString.Trim <> "" Then
-								oCenter = clsFunctions.BinaryToGeometry(oDataRow("Ort_WKB"))
+								oCenter = BaseClasses.clsFunctions.BinaryToGeometry(oDataRow("Ort_WKB"))
 							End If
 							If oCenter IsNot Nothing Then
 								If EPSG <> 4326 Then
@@ -735,7 +735,7 @@ Friend Class clsExport_Shape_Beobachtungen
 
 					oFeature = _FeatureSet_Points.AddFeature(oPoint)
 					For iLoop As Integer = 0 To Properties.ShapeFieldList.Count - 1
-						oShapeField = Properties.ShapeFieldList(iLoop)
+						oShapeField = Properties.ShapeFieldList.Item(iLoop)
 						Select Case Path.GetExtension(FileName).Trim.ToLower
 							Case ".gpkg"
 								sFeld = oShapeField.DataColumnFieldName
@@ -744,7 +744,7 @@ Friend Class clsExport_Shape_Beobachtungen
 						End Select
 
 						Select Case oShapeField.DataSourceType
-							Case clsShapeField.eDataSourceType.Daten, clsShapeField.eDataSourceType.Ort, clsShapeField.eDataSourceType.Herkunft, clsShapeField.eDataSourceType.Aufnahme, clsShapeField.eDataSourceType.Sonderfunktion, clsShapeField.eDataSourceType.NetzCode, clsShapeField.eDataSourceType.VorkommenIDs
+							Case clsShapeField.eDataSourceType.Daten, clsShapeField.eDataSourceType.OrtsDaten, clsShapeField.eDataSourceType.Herkunft, clsShapeField.eDataSourceType.AufnahmeDaten, clsShapeField.eDataSourceType.Sonderfunktion, clsShapeField.eDataSourceType.NetzCode, clsShapeField.eDataSourceType.VorkommenIDs
 								' Fields of these sources that are neither visible nor
 								' standard have no column, so they are skipped.
 								If oShapeField.IsVisible = False AndAlso oShapeField.IsStandardField = False Then
@@ -752,9 +752,9 @@ Friend Class clsExport_Shape_Beobachtungen
 								End If
 								Select Case oShapeField.FieldName.Trim.ToLower
 									Case "LAEACellName".ToLower
-										If IsNumber(NZ(oDataRow("LAEACellCode"), "")) Then oFeature.DataRow(sFeld) = Application.NetObjects.GISFunctions.GetLAEA10CellName(NZ(oDataRow("LAEACellCode"), ""))
+										If Standard.Components.clsGlobalFunctions.IsNumber(NZ(oDataRow("LAEACellCode"), "")) Then oFeature.DataRow(sFeld) = Application.NetObjects.GISFunctions.GetLAEA10CellName(NZ(oDataRow("LAEACellCode"), ""))
 									Case "LAEA1CellName".ToLower
-										If IsNumber(NZ(oDataRow("LAEA1CellCode"), "")) Then oFeature.DataRow(sFeld) = Application.NetObjects.GISFunctions.GetLAEA1CellName(NZ(oDataRow("LAEA1CellCode"), ""))
+										If Standard.Components.clsGlobalFunctions.IsNumber(NZ(oDataRow("LAEA1CellCode"), "")) Then oFeature.DataRow(sFeld) = Application.NetObjects.GISFunctions.GetLAEA1CellName(NZ(oDataRow("LAEA1CellCode"), ""))
 									Case "Ortsbezeichnung".ToLower
 										sInfoText = NZ(oDataRow(oShapeField.FieldName), "").ToString
 										If Properties.IsUseVerwendung = True Then
@@ -792,7 +792,7 @@ Friend Class clsExport_Shape_Beobachtungen
 									Case "Herausgabegenauigkeit".ToLower
 										' Writes the text for the effective precision applied
 										' to this point, not the record's stored value.
-										oFeature.DataRow(sFeld) = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Herausgabegenauigkeit, iGenauigkeit, BaseClasses.clsEnums.eSprache.Any)
+										oFeature.DataRow(sFeld) = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.DataAccuracy, iGenauigkeit, BaseClasses.clsEnums.eSprache.KeineAuswahl)
 									Case "Geschlecht".ToLower
 										Select Case NZ(oDataRow("ID_Geschlecht"), 0)
 											Case BaseClasses.clsEnums.eGeschlecht.Maennlich
@@ -812,36 +812,36 @@ Friend Class clsExport_Shape_Beobachtungen
 												oFeature.DataRow(sFeld) = Application.NetObjects.ArtData.ArtData(NZ(oDataRow("ID_Art_Wirtsvogel"), 0)).Art_Wissenschaftlich_Autor
 										End Select
 									Case "Fundzustand".ToLower
-										If IsNumber(NZ(oDataRow("ID_Fundzustand"), "")) Then
-											oFeature.DataRow(sFeld) = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Fundzustand, CInt(NZ(oDataRow("ID_Fundzustand"), 0)), BaseClasses.clsEnums.eSprache.Any)
+										If Standard.Components.clsGlobalFunctions.IsNumber(NZ(oDataRow("ID_Fundzustand"), "")) Then
+											oFeature.DataRow(sFeld) = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Fundzustand, CInt(NZ(oDataRow("ID_Fundzustand"), 0)), BaseClasses.clsEnums.eSprache.KeineAuswahl)
 										End If
 									Case "Fundursache".ToLower
-										If IsNumber(NZ(oDataRow("ID_Fundursache"), "")) Then
-											oFeature.DataRow(sFeld) = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Fundursache, CInt(NZ(oDataRow("ID_Fundursache"), 0)), BaseClasses.clsEnums.eSprache.Any)
+										If Standard.Components.clsGlobalFunctions.IsNumber(NZ(oDataRow("ID_Fundursache"), "")) Then
+											oFeature.DataRow(sFeld) = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Fundursache, CInt(NZ(oDataRow("ID_Fundursache"), 0)), BaseClasses.clsEnums.eSprache.KeineAuswahl)
 										End If
 									Case "Fundstatus".ToLower
-										If IsNumber(NZ(oDataRow("ID_Fundstatus"), "")) Then
-											oFeature.DataRow(sFeld) = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Fundstatus, CInt(NZ(oDataRow("ID_Fundstatus"), 0)), BaseClasses.clsEnums.eSprache.Any)
+										If Standard.Components.clsGlobalFunctions.IsNumber(NZ(oDataRow("ID_Fundstatus"), "")) Then
+											oFeature.DataRow(sFeld) = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Fundstatus, CInt(NZ(oDataRow("ID_Fundstatus"), 0)), BaseClasses.clsEnums.eSprache.KeineAuswahl)
 										End If
 									Case "BStatus_1".ToLower
-										If IsNumber(NZ(oDataRow("ID_BStatus_1"), "")) Then
-											oFeature.DataRow(sFeld) = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.BStatus_1, CInt(NZ(oDataRow("ID_BStatus_1"), 0)), BaseClasses.clsEnums.eSprache.Any)
+										If Standard.Components.clsGlobalFunctions.IsNumber(NZ(oDataRow("ID_BStatus_1"), "")) Then
+											oFeature.DataRow(sFeld) = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.BStatus1, CInt(NZ(oDataRow("ID_BStatus_1"), 0)), BaseClasses.clsEnums.eSprache.KeineAuswahl)
 										End If
 									Case "BStatus_2".ToLower
-										If IsNumber(NZ(oDataRow("ID_BStatus_2"), "")) Then
-											oFeature.DataRow(sFeld) = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.BStatus_2, CInt(NZ(oDataRow("ID_BStatus_2"), 0)), BaseClasses.clsEnums.eSprache.Any)
+										If Standard.Components.clsGlobalFunctions.IsNumber(NZ(oDataRow("ID_BStatus_2"), "")) Then
+											oFeature.DataRow(sFeld) = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Brutstatus, CInt(NZ(oDataRow("ID_BStatus_2"), 0)), BaseClasses.clsEnums.eSprache.KeineAuswahl)
 										End If
 									Case "BStatus_3".ToLower
-										If IsNumber(NZ(oDataRow("ID_BStatus_3"), "")) Then
-											oFeature.DataRow(sFeld) = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.Bstatus_3, CInt(NZ(oDataRow("ID_BStatus_3"), 0)), BaseClasses.clsEnums.eSprache.Any)
+										If Standard.Components.clsGlobalFunctions.IsNumber(NZ(oDataRow("ID_BStatus_3"), "")) Then
+											oFeature.DataRow(sFeld) = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.BStatus3, CInt(NZ(oDataRow("ID_BStatus_3"), 0)), BaseClasses.clsEnums.eSprache.KeineAuswahl)
 										End If
 									Case "BStatus_4".ToLower
-										If IsNumber(NZ(oDataRow("ID_BStatus_4"), "")) Then
-											oFeature.DataRow(sFeld) = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.BStatus_4, CInt(NZ(oDataRow("ID_BStatus_4"), 0)), BaseClasses.clsEnums.eSprache.Any)
+										If Standard.Components.clsGlobalFunctions.IsNumber(NZ(oDataRow("ID_BStatus_4"), "")) Then
+											oFeature.DataRow(sFeld) = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.BStatus4, CInt(NZ(oDataRow("ID_BStatus_4"), 0)), BaseClasses.clsEnums.eSprache.KeineAuswahl)
 										End If
 									Case "VerifikationRing".ToLower
-										If IsNumber(NZ(oDataRow("ID_VerifikationRing"), "")) Then
-											oFeature.DataRow(sFeld) = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.VerifikationRing, CInt(NZ(oDataRow("ID_VerifikationRing"), 0)), BaseClasses.clsEnums.eSprache.Any)
+										If Standard.Components.clsGlobalFunctions.IsNumber(NZ(oDataRow("ID_VerifikationRing"), "")) Then
+											oFeature.DataRow(sFeld) = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.VerifikationRingnummer, CInt(NZ(oDataRow("ID_VerifikationRing"), 0)), BaseClasses.clsEnums.eSprache.KeineAuswahl)
 										End If
 									Case "Modultyp".ToLower
 										oFeature.DataRow(sFeld) = BaseClasses.clsEnums.GetEnumDescription(CType(NZ(oDataRow("ID_AddIn"), 0), BaseClasses.clsEnums.eAddInType))
@@ -856,9 +856,9 @@ Friend Class clsExport_Shape_Beobachtungen
 									Case "DatumText".ToLower
 										If IsDate(NZ(oDataRow("Datum"), "")) Then
 											oFeature.DataRow(sFeld) = CDate(NZ(oDataRow("Datum"), "")).Date.ToString("yyyy-MM-dd")
-										ElseIf IsNumber(NZ(oDataRow("Monat"), "").ToString.Trim) AndAlso IsNumber(NZ(oDataRow("Jahr"), "").ToString.Trim) AndAlso NZ(oDataRow("Monat"), "").ToString.Trim <> "0" AndAlso NZ(oDataRow("Jahr"), "").ToString.Trim <> "0" Then
+										ElseIf Standard.Components.clsGlobalFunctions.IsNumber(NZ(oDataRow("Monat"), "").ToString.Trim) AndAlso Standard.Components.clsGlobalFunctions.IsNumber(NZ(oDataRow("Jahr"), "").ToString.Trim) AndAlso NZ(oDataRow("Monat"), "").ToString.Trim <> "0" AndAlso NZ(oDataRow("Jahr"), "").ToString.Trim <> "0" Then
 											oFeature.DataRow(sFeld) = NZ(oDataRow("Jahr"), "").ToString.Trim & "-" & CInt(NZ(oDataRow("Monat"), "").ToString.Trim).ToString("00") & "-00"
-										ElseIf IsNumber(NZ(oDataRow("Jahr"), "").ToString.Trim) AndAlso NZ(oDataRow("Jahr"), "").ToString.Trim <> "0" Then
+										ElseIf Standard.Components.clsGlobalFunctions.IsNumber(NZ(oDataRow("Jahr"), "").ToString.Trim) AndAlso NZ(oDataRow("Jahr"), "").ToString.Trim <> "0" Then
 											oFeature.DataRow(sFeld) = NZ(oDataRow("Jahr"), "").ToString.Trim & "-00-00"
 										End If
 									Case "Tag".ToLower
@@ -870,12 +870,12 @@ Friend Class clsExport_Shape_Beobachtungen
 											oFeature.DataRow(sFeld) = CDate(NZ(oDataRow("Datum"), "")).ToString("HH:mm")
 										End If
 									Case "GenauigkeitAnzahl".ToLower
-										If IsNumber(NZ(oDataRow("ID_GenauigkeitAnzahl"), "")) Then
-											oFeature.DataRow(sFeld) = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.GenauigkeitAnzahl, CInt(NZ(oDataRow("ID_GenauigkeitAnzahl"), 0)), BaseClasses.clsEnums.eSprache.Any)
+										If Standard.Components.clsGlobalFunctions.IsNumber(NZ(oDataRow("ID_GenauigkeitAnzahl"), "")) Then
+											oFeature.DataRow(sFeld) = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.GenauigkeitAnzahl, CInt(NZ(oDataRow("ID_GenauigkeitAnzahl"), 0)), BaseClasses.clsEnums.eSprache.KeineAuswahl)
 										End If
 									Case "GenauigkeitDatum".ToLower
-										If IsNumber(NZ(oDataRow("ID_GenauigkeitDatum"), "")) Then
-											oFeature.DataRow(sFeld) = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.GenauigkeitDatum, CInt(NZ(oDataRow("ID_GenauigkeitDatum"), 0)), BaseClasses.clsEnums.eSprache.Any)
+										If Standard.Components.clsGlobalFunctions.IsNumber(NZ(oDataRow("ID_GenauigkeitDatum"), "")) Then
+											oFeature.DataRow(sFeld) = Application.NetObjects.MemoryData.GetValue(clsMemoryData.eMemoryDataType.GenauigkeitDatum, CInt(NZ(oDataRow("ID_GenauigkeitDatum"), 0)), BaseClasses.clsEnums.eSprache.KeineAuswahl)
 										End If
 									Case "EPSG".ToLower
 										oFeature.DataRow(sFeld) = EPSG
@@ -900,7 +900,7 @@ Friend Class clsExport_Shape_Beobachtungen
 
 									Case Else
 										Select Case oShapeField.ShapeFieldType
-											Case clsFunctions.eShapeFieldType.eShape_NUMBER
+											Case Standard.GIS.clsFunctions.eShapeFieldType.IntegerField
 												' Boolean columns become 1 or 0. Only "1", "ja",
 												' "true" and "wahr" count as true, in any case.
 												If oDataRow.Table.Columns(oShapeField.FieldName).DataType.Name.ToString.Trim.ToLower = "Boolean".ToLower Then
@@ -911,12 +911,12 @@ Friend Class clsExport_Shape_Beobachtungen
 															oFeature.DataRow(sFeld) = 0
 													End Select
 												Else
-													If IsNumber(NZ(oDataRow(oShapeField.FieldName), "")) = True Then
+													If Standard.Components.clsGlobalFunctions.IsNumber(NZ(oDataRow(oShapeField.FieldName), "")) = True Then
 														oFeature.DataRow(sFeld) = NZ(oDataRow(oShapeField.FieldName), DBNull.Value)
 													End If
 												End If
-											Case clsFunctions.eShapeFieldType.eShape_FLOAT
-												If IsNumber(NZ(oDataRow(oShapeField.FieldName), "")) = True Then
+											Case Standard.GIS.clsFunctions.eShapeFieldType.DoubleField
+												If Standard.Components.clsGlobalFunctions.IsNumber(NZ(oDataRow(oShapeField.FieldName), "")) = True Then
 													oFeature.DataRow(sFeld) = NZ(oDataRow(oShapeField.FieldName), DBNull.Value)
 												End If
 											Case Else
@@ -947,7 +947,7 @@ Friend Class clsExport_Shape_Beobachtungen
 										End Select
 
 								End Select
-							Case clsShapeField.eDataSourceType.Details
+							Case clsShapeField.eDataSourceType.Zusatzfelder
 								If sOrt_GUID_Daten.Trim = "" Then
 									Continue For
 								End If
@@ -963,12 +963,12 @@ Friend Class clsExport_Shape_Beobachtungen
 								''bei Verwendung = Text für Wegfall
 								If sInfoText.Trim <> "" Then
 									Select Case oShapeField.ShapeFieldType
-										Case clsFunctions.eShapeFieldType.eShape_NUMBER
-											If IsNumber(sInfoText) = True Then
+										Case Standard.GIS.clsFunctions.eShapeFieldType.IntegerField
+											If Standard.Components.clsGlobalFunctions.IsNumber(sInfoText) = True Then
 												oFeature.DataRow(sFeld) = CInt(sInfoText)
 											End If
-										Case clsFunctions.eShapeFieldType.eShape_FLOAT
-											If IsNumber(sInfoText) = True Then
+										Case Standard.GIS.clsFunctions.eShapeFieldType.DoubleField
+											If Standard.Components.clsGlobalFunctions.IsNumber(sInfoText) = True Then
 												' CDbl_DE is given comma decimals, so "1.5" is
 												' turned into "1,5" first.
 												oFeature.DataRow(sFeld) = CDbl_DE(sInfoText.Replace(".", ","))
@@ -981,7 +981,7 @@ Friend Class clsExport_Shape_Beobachtungen
 									End Select
 								End If
 
-							Case clsShapeField.eDataSourceType.DetailsAnzahlen
+							Case clsShapeField.eDataSourceType.Anzahlen
 								If sOrt_GUID_Daten.Trim = "" Then
 									Continue For
 								End If
@@ -994,20 +994,20 @@ Friend Class clsExport_Shape_Beobachtungen
 								' A numeric FieldName is a count type id read from the
 								' details. A count of 0 leaves the field empty. Otherwise the
 								' value comes from the row column of that name.
-								If IsNumber(oShapeField.FieldName) = True Then
+								If Standard.Components.clsGlobalFunctions.IsNumber(oShapeField.FieldName) = True Then
 									sInfoText = oBeobachtungen.Details.Value_Anzahl(sOrt_GUID_Daten, CInt(oShapeField.FieldName))
-									If IsNumber(sInfoText) = True Then
+									If Standard.Components.clsGlobalFunctions.IsNumber(sInfoText) = True Then
 										If sInfoText.Trim <> "0" Then
 											oFeature.DataRow(sFeld) = CInt(sInfoText)
 										End If
 									End If
 								Else
-									If IsNumber(NZ(oDataRow(oShapeField.FieldName), "")) = True Then
+									If Standard.Components.clsGlobalFunctions.IsNumber(NZ(oDataRow(oShapeField.FieldName), "")) = True Then
 										oFeature.DataRow(sFeld) = NZ(oDataRow(oShapeField.FieldName), DBNull.Value)
 									End If
 								End If
 
-							Case clsShapeField.eDataSourceType.DetailsMonitoringdaten
+							Case clsShapeField.eDataSourceType.Monitoringdaten
 								If sOrt_GUID_Daten.Trim = "" Then
 									Continue For
 								End If
@@ -1017,20 +1017,20 @@ Friend Class clsExport_Shape_Beobachtungen
 								End If
 
 								sInfoText = ""
-								If IsNumber(oShapeField.FieldName) = True Then sInfoText = oBeobachtungen.Details.Value_Monitoringdaten(sOrt_GUID_Daten, CInt(oShapeField.FieldName))
+								If Standard.Components.clsGlobalFunctions.IsNumber(oShapeField.FieldName) = True Then sInfoText = oBeobachtungen.Details.Value_Monitoringdaten(sOrt_GUID_Daten, CInt(oShapeField.FieldName))
 
 								''bei Verwendung = Text für Wegfall
 								If sInfoText.Trim <> "" Then
 									Select Case oShapeField.ShapeFieldType
-										Case clsFunctions.eShapeFieldType.eShape_NUMBER
-											If IsNumber(sInfoText) = True Then
+										Case Standard.GIS.clsFunctions.eShapeFieldType.IntegerField
+											If Standard.Components.clsGlobalFunctions.IsNumber(sInfoText) = True Then
 												' A monitoring value of 0 leaves the field empty.
 												If sInfoText.Trim <> "0" Then
 													oFeature.DataRow(sFeld) = CInt(sInfoText)
 												End If
 											End If
-										Case clsFunctions.eShapeFieldType.eShape_FLOAT
-											If IsNumber(sInfoText) = True Then
+										Case Standard.GIS.clsFunctions.eShapeFieldType.DoubleField
+											If Standard.Components.clsGlobalFunctions.IsNumber(sInfoText) = True Then
 												If sInfoText.Trim <> "0" Then
 													oFeature.DataRow(sFeld) = CDbl_DE(sInfoText.Replace(".", ","))
 												End If
@@ -1052,12 +1052,12 @@ Friend Class clsExport_Shape_Beobachtungen
 								''bei Verwendung = Text für Wegfall
 								If sInfoText.Trim <> "" Then
 									Select Case oShapeField.ShapeFieldType
-										Case clsFunctions.eShapeFieldType.eShape_NUMBER
-											If IsNumber(sInfoText) = True Then
+										Case Standard.GIS.clsFunctions.eShapeFieldType.IntegerField
+											If Standard.Components.clsGlobalFunctions.IsNumber(sInfoText) = True Then
 												oFeature.DataRow(sFeld) = CInt(sInfoText)
 											End If
-										Case clsFunctions.eShapeFieldType.eShape_FLOAT
-											If IsNumber(sInfoText) = True Then
+										Case Standard.GIS.clsFunctions.eShapeFieldType.DoubleField
+											If Standard.Components.clsGlobalFunctions.IsNumber(sInfoText) = True Then
 												oFeature.DataRow(sFeld) = CDbl_DE(sInfoText.Replace(".", ","))
 											End If
 										Case Else
@@ -1068,7 +1068,7 @@ Friend Class clsExport_Shape_Beobachtungen
 									End Select
 								End If
 
-							Case clsShapeField.eDataSourceType.Ortsdetail
+							Case clsShapeField.eDataSourceType.OrtsDetails
 								If sOrt_GUID_Ort.Trim = "" Then
 									Continue For
 								End If
@@ -1082,12 +1082,12 @@ Friend Class clsExport_Shape_Beobachtungen
 								''bei Verwendung = Text für Wegfall
 								If sInfoText.Trim <> "" Then
 									Select Case oShapeField.ShapeFieldType
-										Case clsFunctions.eShapeFieldType.eShape_NUMBER
-											If IsNumber(sInfoText) = True Then
+										Case Standard.GIS.clsFunctions.eShapeFieldType.IntegerField
+											If Standard.Components.clsGlobalFunctions.IsNumber(sInfoText) = True Then
 												oFeature.DataRow(sFeld) = CInt(sInfoText)
 											End If
-										Case clsFunctions.eShapeFieldType.eShape_FLOAT
-											If IsNumber(sInfoText) = True Then
+										Case Standard.GIS.clsFunctions.eShapeFieldType.DoubleField
+											If Standard.Components.clsGlobalFunctions.IsNumber(sInfoText) = True Then
 												oFeature.DataRow(sFeld) = CDbl_DE(sInfoText.Replace(".", ","))
 											End If
 										Case Else
@@ -1098,7 +1098,7 @@ Friend Class clsExport_Shape_Beobachtungen
 									End Select
 								End If
 
-							Case clsShapeField.eDataSourceType.Artendaten
+							Case clsShapeField.eDataSourceType.Arten
 								If iID_Art = 0 Then Continue For
 
 								If oShapeField.IsVisible = False Then
@@ -1110,12 +1110,12 @@ Friend Class clsExport_Shape_Beobachtungen
 								''bei Verwendung = Text für Wegfall
 								If sInfoText.Trim <> "" Then
 									Select Case oShapeField.ShapeFieldType
-										Case clsFunctions.eShapeFieldType.eShape_NUMBER
-											If IsNumber(sInfoText) = True Then
+										Case Standard.GIS.clsFunctions.eShapeFieldType.IntegerField
+											If Standard.Components.clsGlobalFunctions.IsNumber(sInfoText) = True Then
 												oFeature.DataRow(sFeld) = CInt(sInfoText)
 											End If
-										Case clsFunctions.eShapeFieldType.eShape_FLOAT
-											If IsNumber(sInfoText) = True Then
+										Case Standard.GIS.clsFunctions.eShapeFieldType.DoubleField
+											If Standard.Components.clsGlobalFunctions.IsNumber(sInfoText) = True Then
 												oFeature.DataRow(sFeld) = CDbl_DE(sInfoText.Replace(".", ","))
 											End If
 										Case Else
@@ -1149,12 +1149,12 @@ Friend Class clsExport_Shape_Beobachtungen
 										sInfoText = NZ(oBearbeitungDaten("Value"), "").ToString
 
 										Select Case oShapeField.ShapeFieldType
-											Case clsFunctions.eShapeFieldType.eShape_NUMBER
-												If IsNumber(sInfoText) = True Then
+											Case Standard.GIS.clsFunctions.eShapeFieldType.IntegerField
+												If Standard.Components.clsGlobalFunctions.IsNumber(sInfoText) = True Then
 													oFeature.DataRow(sFeld) = CInt(sInfoText)
 												End If
-											Case clsFunctions.eShapeFieldType.eShape_FLOAT
-												If IsNumber(sInfoText) = True Then
+											Case Standard.GIS.clsFunctions.eShapeFieldType.DoubleField
+												If Standard.Components.clsGlobalFunctions.IsNumber(sInfoText) = True Then
 													oFeature.DataRow(sFeld) = CDbl_DE(sInfoText.Replace(".", ","))
 												End If
 											Case Else
@@ -1168,7 +1168,7 @@ Friend Class clsExport_Shape_Beobachtungen
 									End If
 								Next
 
-							Case clsShapeField.eDataSourceType.ShapeExport
+							Case clsShapeField.eDataSourceType.OtherData
 								If oShapeField.IsVisible = False And oShapeField.IsStandardField = False Then
 									Continue For
 								End If
@@ -1230,7 +1230,7 @@ Friend Class clsExport_Shape_Beobachtungen
 										If dt_Datum.HasValue Then
 											sInfoText = Application.NetObjects.Functions.GetWolfsjahr(dt_Datum)
 										Else
-											If IsNumber(NZ(oDataRow("Monat"), 0)) And IsNumber(NZ(oDataRow("Jahr"), 0)) Then
+											If Standard.Components.clsGlobalFunctions.IsNumber(NZ(oDataRow("Monat"), 0)) And Standard.Components.clsGlobalFunctions.IsNumber(NZ(oDataRow("Jahr"), 0)) Then
 												sInfoText = Application.NetObjects.Functions.GetWolfsjahr(CInt(NZ(oDataRow("Monat"), 0)), CInt(NZ(oDataRow("Jahr"), 0)))
 											End If
 										End If
@@ -1239,7 +1239,7 @@ Friend Class clsExport_Shape_Beobachtungen
 										End If
 									Case Else
 										Select Case oShapeField.ShapeFieldType
-											Case clsFunctions.eShapeFieldType.eShape_NUMBER
+											Case Standard.GIS.clsFunctions.eShapeFieldType.IntegerField
 												If oDataRow.Table.Columns(oShapeField.FieldName).DataType.Name.ToString.Trim.ToLower = "Boolean".ToLower Then
 													Select Case NZ(oDataRow(oShapeField.FieldName), "").ToString.Trim.ToLower
 														Case "1", "ja", "true", "wahr"
@@ -1248,12 +1248,12 @@ Friend Class clsExport_Shape_Beobachtungen
 															oFeature.DataRow(sFeld) = 0
 													End Select
 												Else
-													If IsNumber(NZ(oDataRow(oShapeField.FieldName), "")) = True Then
+													If Standard.Components.clsGlobalFunctions.IsNumber(NZ(oDataRow(oShapeField.FieldName), "")) = True Then
 														oFeature.DataRow(sFeld) = NZ(oDataRow(oShapeField.FieldName), DBNull.Value)
 													End If
 												End If
-											Case clsFunctions.eShapeFieldType.eShape_FLOAT
-												If IsNumber(NZ(oDataRow(oShapeField.FieldName), "")) = True Then
+											Case Standard.GIS.clsFunctions.eShapeFieldType.DoubleField
+												If Standard.Components.clsGlobalFunctions.IsNumber(NZ(oDataRow(oShapeField.FieldName), "")) = True Then
 													oFeature.DataRow(sFeld) = NZ(oDataRow(oShapeField.FieldName), DBNull.Value)
 												End If
 											Case Else

@@ -20,7 +20,7 @@ Public Class clsHerausgabe
     Private _App As clsApplication = Nothing
     Private _AssiHerausgabe As frmAssiHerausgabe = Nothing
     Private _FeatureSet As FeatureSet = Nothing
-    Private _GroupList As clsGroupList = Nothing
+    ' set aside: clsGroupList (002's is out, 004's comes after 005) is not reachable from 005: Private _GroupList As clsGroupList = Nothing
     Private _Export_MBCS As clsExport_MBCS_MultiBaseCS = Nothing
     ''' <summary>
     ''' Declared WithEvents so that each new progress form assigned in a DoWork method is wired
@@ -75,12 +75,12 @@ Public Class clsHerausgabe
         End Get
     End Property
 
-    Private ReadOnly Property GroupList As clsGroupList
-        Get
-            If _GroupList Is Nothing Then _GroupList = New clsGroupList(_App)
-            Return _GroupList
-        End Get
-    End Property
+    ' set aside: clsGroupList (002's is out, 004's comes after 005) is not reachable from 005: Private ReadOnly Property GroupList As clsGroupList
+        ' set aside: Get
+            ' set aside: If _GroupList Is Nothing Then _GroupList = New clsGroupList(_App)
+            ' set aside: Return _GroupList
+        ' set aside: End Get
+    ' set aside: End Property
 
     ''' <summary>
     ''' Used only as selectors in GetFilterItems; the numbers never reach SQL.
@@ -116,11 +116,11 @@ Public Class clsHerausgabe
         _ProgressQueryCancel = False
 
         Select Case _AssiHerausgabe.Modus
-            Case frmAssiHerausgabe.eModus_Herausgabe.Artenliste_MeTaebs
+            Case frmAssiHerausgabe.eModus_Herausgabe.Artenliste_MTB
                 Return DoWork_ArtenlisteMTB()
             Case frmAssiHerausgabe.eModus_Herausgabe.Artenliste_Shape
                 Return DoWork_ArtenlisteShape()
-            Case frmAssiHerausgabe.eModus_Herausgabe.Punktgenau_MeTaebs
+            Case frmAssiHerausgabe.eModus_Herausgabe.Punktgenau_MTB
                 Return DoWork_PunktgenauMTB()
             Case frmAssiHerausgabe.eModus_Herausgabe.Punktgenau_Shape
                 Return DoWork_PunktgenauShape()
@@ -216,7 +216,7 @@ Public Class clsHerausgabe
                 ' extended mode takes the wizard's choices. Any other mode leaves the
                 ' clsBeobachtungen defaults.
                 Select Case _AssiHerausgabe.Modus
-                    Case frmAssiHerausgabe.eModus_Herausgabe.Punktgenau_MeTaebs,
+                    Case frmAssiHerausgabe.eModus_Herausgabe.Punktgenau_MTB,
                          frmAssiHerausgabe.eModus_Herausgabe.Punktgenau_Shape
 
                         .UseHerausgabe = True
@@ -264,28 +264,28 @@ Public Class clsHerausgabe
         Dim oDataTable As DataTable
 
         ' GroupList lives as long as this object, so its GUIDs are reset before each run.
-        GroupList.Clear_GUID_Daten()
-        GroupList.GUIDsDaten = Export_GUID_Daten.Copy
-        GroupList.ProgressStyle = _ProgressStyle
+        ' set aside: clsGroupList (002's is out, 004's comes after 005) is not reachable from 005: GroupList.Clear_GUID_Daten()
+        ' set aside: GroupList.GUIDsDaten = Export_GUID_Daten.Copy
+        ' set aside: GroupList.ProgressStyle = _ProgressStyle
 
-        If GroupList.DoWork(True) = True Then
+        ' set aside: If GroupList.DoWork(True) = True Then
 
-            oDataTable = GroupList.DataTable
+            ' set aside: oDataTable = GroupList.DataTable
 
             ' GetTempFileName creates a zero-byte .tmp file. It is deleted because the renamed
             ' path below is a different file, and the placeholder would otherwise remain
             ' untracked.
-            File.Delete(sFileExcel)
+            ' set aside: File.Delete(sFileExcel)
             ' The base name is replaced and then the extension, so tmp4A2.tmp becomes
             ' Artenliste_<dd-MM-yyyy>.xlsx in the same temp folder.
-            sFileExcel = sFileExcel.Replace(Path.GetFileNameWithoutExtension(sFileExcel), "Artenliste_" & Now.ToString("dd.MM.yyyy").Replace(".", "-"))
-            sFileExcel = sFileExcel.Replace(".tmp", ".xlsx")
+            ' set aside: sFileExcel = sFileExcel.Replace(Path.GetFileNameWithoutExtension(sFileExcel), "Artenliste_" & Now.ToString("dd.MM.yyyy").Replace(".", "-"))
+            ' set aside: sFileExcel = sFileExcel.Replace(".tmp", ".xlsx")
 
-            _App.NetObjects.Access.DataTableToExcelFile(oDataTable, sFileExcel, "Artenliste", Nothing)
+            ' set aside: _App.NetObjects.Access.DataTableToExcelFile(oDataTable, sFileExcel, "Artenliste", Nothing)
 
-            AddTempFile(sFileExcel)
+            ' set aside: AddTempFile(sFileExcel)
 
-        End If
+        ' set aside: End If
 
     End Sub
 
@@ -308,9 +308,9 @@ Public Class clsHerausgabe
             sFile = sFile.Replace(".tmp", ".mbcex")
 
             'Export protokollieren
-            Dim oExport As New clsExport(_App)
+            Dim oExport As New NORNERIO.MultiBaseCS.BaseClasses.clsExport(_App)
             With oExport
-                .ID_Exporttyp = clsEnums.eExportTypes.Herausgabeassistent
+                .ID_Exporttyp = clsEnums.eExportTypes.MBCS_MultiBaseCS
                 .Bemerkung = "per Herausgabeassistent"
                 .DateExport = Now
                 .GUID_User = _App.User.GUID_User
@@ -745,7 +745,7 @@ Public Class clsHerausgabe
                                     ' Oracle and PostgreSQL compare LIKE case-sensitively, so
                                     ' both sides are upper-cased there to match the other
                                     ' engines.
-                                    Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
+                                    Case Standard.BaseClasses.Enums.eDBMS.eOracle, Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                                         oStringBuilder.Append("UPPER(BNatSchG) LIKE UPPER('" & s.Replace("'", "''") & "')")
                                     Case Else
                                         oStringBuilder.Append("BNatSchG LIKE '" & s.Replace("'", "''") & "'")
@@ -762,7 +762,7 @@ Public Class clsHerausgabe
                                 If oStringBuilder.Length > 0 Then oStringBuilder.Append(" OR ")
 
                                 Select Case _App.Database.DBMS
-                                    Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
+                                    Case Standard.BaseClasses.Enums.eDBMS.eOracle, Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                                         oStringBuilder.Append("UPPER(FFH) LIKE UPPER('" & s.Replace("'", "''") & "')")
                                     Case Else
                                         oStringBuilder.Append("FFH LIKE '" & s.Replace("'", "''") & "'")
@@ -779,7 +779,7 @@ Public Class clsHerausgabe
                                 If oStringBuilder.Length > 0 Then oStringBuilder.Append(" OR ")
 
                                 Select Case _App.Database.DBMS
-                                    Case Enums.eDBMS.eOracle, Enums.eDBMS.ePostGreSQL
+                                    Case Standard.BaseClasses.Enums.eDBMS.eOracle, Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                                         oStringBuilder.Append("UPPER(RL" & CInt(_App.System.Bundesland) & ") LIKE UPPER('" & s.Replace("'", "''") & "')")
                                     Case Else
                                         oStringBuilder.Append("RL" & CInt(_App.System.Bundesland) & " LIKE '" & s.Replace("'", "''") & "'")
@@ -984,7 +984,7 @@ Public Class clsHerausgabe
             ' gives "Jahr < N+1", which is the same as Jahr <= N for whole years.
             If _AssiHerausgabe.EndJahr > 0 Then oSQL.Append("AND Jahr < " & _AssiHerausgabe.EndJahr + 1)
 
-            _App.AddLog(clsEnums.eAction.Query, "Abfrage: Herausgabeassistent", oSQL.ToString, -1, -1)
+            _App.AddLog(clsEnums.eAction.eFilterSQL, "Abfrage: Herausgabeassistent", oSQL.ToString, -1, -1)
             Dim oDataSet As DataSet = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, oSQL.ToString, _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 
             ' There are two separate empty checks: no rows from SQL here, and no row inside
@@ -1156,14 +1156,14 @@ Public Class clsHerausgabe
 
             'Filter erstellen
             Select Case _App.Database.DBMS
-                Case Enums.eDBMS.eAccess
+                Case Standard.BaseClasses.Enums.eDBMS.eAccess
                     ' The NULL-or-empty test differs by engine. Oracle stores '' as NULL, so
                     ' NVL maps NULL to a single space and compares with that. The fallback
                     ' branch tests IS NULL only, so empty strings count as set there.
                     sFilterFFH = "tblDaten.ID_Art IN (SELECT tblArten.ID_ART FROM tblArten WHERE NOT ISNULL(tblArten.RL" & CInt(_App.System.Bundesland) & ",'') = '' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT ISNULL(tblArten.FFH,'') = '' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT ISNULL(tblArten.BNATSCHG,'') = '')"
-                Case Enums.eDBMS.eOracle
+                Case Standard.BaseClasses.Enums.eDBMS.eOracle
                     sFilterFFH = "tblDaten.ID_Art IN (SELECT tblArten.ID_ART FROM tblArten WHERE NOT NVL(tblArten.RL" & CInt(_App.System.Bundesland) & ",' ') = ' ' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT NVL(tblArten.FFH,' ') = ' ' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT NVL(tblArten.BNATSCHG,' ') = ' ')"
-                Case Enums.eDBMS.ePostGreSQL
+                Case Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                     sFilterFFH = "tblDaten.ID_Art IN (SELECT tblArten.ID_ART FROM tblArten WHERE NOT COALESCE(tblArten.RL" & CInt(_App.System.Bundesland) & ",'') = '' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT COALESCE(tblArten.FFH,'') = '' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT COALESCE(tblArten.BNATSCHG,'') = '')"
                 Case Else
                     sFilterFFH = "tblDaten.ID_Art IN (SELECT tblArten.ID_ART FROM tblArten WHERE NOT tblArten.RL" & CInt(_App.System.Bundesland) & " IS NULL OR NOT tblArten.FFH IS NULL OR NOT tblArten.BNATSCHG IS NULL)"
@@ -1203,7 +1203,7 @@ Public Class clsHerausgabe
             ' The last clause, so it carries no trailing "AND".
             oSQL.Append("Jahr > " & Now.Year - 5)
 
-            _App.AddLog(clsEnums.eAction.Query, "Abfrage: Herausgabeassistent", oSQL.ToString, -1, -1)
+            _App.AddLog(clsEnums.eAction.eFilterSQL, "Abfrage: Herausgabeassistent", oSQL.ToString, -1, -1)
             Dim oDataSet As DataSet = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, oSQL.ToString, _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 
             If oDataSet.Tables(0).Rows.Count = 0 Then
@@ -1344,11 +1344,11 @@ Public Class clsHerausgabe
 
             'Filter erstellen
             Select Case _App.Database.DBMS
-                Case Enums.eDBMS.eAccess
+                Case Standard.BaseClasses.Enums.eDBMS.eAccess
                     sFilterFFH = "tblDaten.ID_Art IN (SELECT tblArten.ID_ART FROM tblArten WHERE NOT ISNULL(tblArten.RL" & CInt(_App.System.Bundesland) & ",'') = '' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT ISNULL(tblArten.FFH,'') = '' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT ISNULL(tblArten.BNATSCHG,'') = '')"
-                Case Enums.eDBMS.eOracle
+                Case Standard.BaseClasses.Enums.eDBMS.eOracle
                     sFilterFFH = "tblDaten.ID_Art IN (SELECT tblArten.ID_ART FROM tblArten WHERE NOT NVL(tblArten.RL" & CInt(_App.System.Bundesland) & ",' ') = ' ' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT NVL(tblArten.FFH,' ') = ' ' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT NVL(tblArten.BNATSCHG,' ') = ' ')"
-                Case Enums.eDBMS.ePostGreSQL
+                Case Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                     sFilterFFH = "tblDaten.ID_Art IN (SELECT tblArten.ID_ART FROM tblArten WHERE NOT COALESCE(tblArten.RL" & CInt(_App.System.Bundesland) & ",'') = '' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT COALESCE(tblArten.FFH,'') = '' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT COALESCE(tblArten.BNATSCHG,'') = '')"
                 Case Else
                     sFilterFFH = "tblDaten.ID_Art IN (SELECT tblArten.ID_ART FROM tblArten WHERE NOT tblArten.RL" & CInt(_App.System.Bundesland) & " IS NULL OR NOT tblArten.FFH IS NULL OR NOT tblArten.BNATSCHG IS NULL)"
@@ -1381,7 +1381,7 @@ Public Class clsHerausgabe
 
             oSQL.Append("Jahr > " & Now.Year - 5)
 
-            _App.AddLog(clsEnums.eAction.Query, "Abfrage: Herausgabeassistent", oSQL.ToString, -1, -1)
+            _App.AddLog(clsEnums.eAction.eFilterSQL, "Abfrage: Herausgabeassistent", oSQL.ToString, -1, -1)
             Dim oDataSet As DataSet = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, oSQL.ToString, _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 
             If oDataSet.Tables(0).Rows.Count = 0 Then
@@ -1518,11 +1518,11 @@ Public Class clsHerausgabe
 
             'Filter erstellen
             Select Case _App.Database.DBMS
-                Case Enums.eDBMS.eAccess
+                Case Standard.BaseClasses.Enums.eDBMS.eAccess
                     sFilterFFH = "tblDaten.ID_Art IN (SELECT tblArten.ID_ART FROM tblArten WHERE NOT ISNULL(tblArten.RL" & CInt(_App.System.Bundesland) & ",'') = '' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT ISNULL(tblArten.FFH,'') = '' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT ISNULL(tblArten.BNATSCHG,'') = '')"
-                Case Enums.eDBMS.eOracle
+                Case Standard.BaseClasses.Enums.eDBMS.eOracle
                     sFilterFFH = "tblDaten.ID_Art IN (SELECT tblArten.ID_ART FROM tblArten WHERE NOT NVL(tblArten.RL" & CInt(_App.System.Bundesland) & ",' ') = ' ' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT NVL(tblArten.FFH,' ') = ' ' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT NVL(tblArten.BNATSCHG,' ') = ' ')"
-                Case Enums.eDBMS.ePostGreSQL
+                Case Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                     sFilterFFH = "tblDaten.ID_Art IN (SELECT tblArten.ID_ART FROM tblArten WHERE NOT COALESCE(tblArten.RL" & CInt(_App.System.Bundesland) & ",'') = '' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT COALESCE(tblArten.FFH,'') = '' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT COALESCE(tblArten.BNATSCHG,'') = '')"
                 Case Else
                     sFilterFFH = "tblDaten.ID_Art IN (SELECT tblArten.ID_ART FROM tblArten WHERE NOT tblArten.RL" & CInt(_App.System.Bundesland) & " IS NULL OR NOT tblArten.FFH IS NULL OR NOT tblArten.BNATSCHG IS NULL)"
@@ -1549,7 +1549,7 @@ Public Class clsHerausgabe
             'Genauigkeit
             oSQL.Append("ID_Toleranz IN (0,1,2,3,4,5,6,7)")
 
-            _App.AddLog(clsEnums.eAction.Query, "Abfrage: Herausgabeassistent", oSQL.ToString, -1, -1)
+            _App.AddLog(clsEnums.eAction.eFilterSQL, "Abfrage: Herausgabeassistent", oSQL.ToString, -1, -1)
             Dim oDataSet As DataSet = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, oSQL.ToString, _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 
             If oDataSet.Tables(0).Rows.Count = 0 Then
@@ -1691,11 +1691,11 @@ Public Class clsHerausgabe
 
             'SQL erstellen
             Select Case _App.Database.DBMS
-                Case Enums.eDBMS.eAccess
+                Case Standard.BaseClasses.Enums.eDBMS.eAccess
                     sFilterFFH = "tblDaten.ID_Art IN (SELECT tblArten.ID_ART FROM tblArten WHERE NOT ISNULL(tblArten.RL" & CInt(_App.System.Bundesland) & ",'') = '' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT ISNULL(tblArten.FFH,'') = '' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT ISNULL(tblArten.BNATSCHG,'') = '')"
-                Case Enums.eDBMS.eOracle
+                Case Standard.BaseClasses.Enums.eDBMS.eOracle
                     sFilterFFH = "tblDaten.ID_Art IN (SELECT tblArten.ID_ART FROM tblArten WHERE NOT NVL(tblArten.RL" & CInt(_App.System.Bundesland) & ",' ') = ' ' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT NVL(tblArten.FFH,' ') = ' ' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT NVL(tblArten.BNATSCHG,' ') = ' ')"
-                Case Enums.eDBMS.ePostGreSQL
+                Case Standard.BaseClasses.Enums.eDBMS.ePostGreSQL
                     sFilterFFH = "tblDaten.ID_Art IN (SELECT tblArten.ID_ART FROM tblArten WHERE NOT COALESCE(tblArten.RL" & CInt(_App.System.Bundesland) & ",'') = '' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT COALESCE(tblArten.FFH,'') = '' UNION SELECT tblArten.ID_ART FROM tblArten WHERE NOT COALESCE(tblArten.BNATSCHG,'') = '')"
                 Case Else
                     sFilterFFH = "tblDaten.ID_Art IN (SELECT tblArten.ID_ART FROM tblArten WHERE NOT tblArten.RL" & CInt(_App.System.Bundesland) & " IS NULL OR NOT tblArten.FFH IS NULL OR NOT tblArten.BNATSCHG IS NULL)"
@@ -1724,7 +1724,7 @@ Public Class clsHerausgabe
             'Genauigkeit
             oSQL.Append("ID_Toleranz IN (0,1,2,3,4)")
 
-            _App.AddLog(clsEnums.eAction.Query, "Abfrage: Herausgabeassistent", oSQL.ToString, -1, -1)
+            _App.AddLog(clsEnums.eAction.eFilterSQL, "Abfrage: Herausgabeassistent", oSQL.ToString, -1, -1)
             Dim oDataSet As DataSet = _App.NetObjects.Access.GetDataSet(_App.Database.OLEDBConnection, oSQL.ToString, _App.Database.CommandTimeOut, False, _App.Database.OLEDBTransaction, True, 0)
 
             If oDataSet.Tables(0).Rows.Count = 0 Then

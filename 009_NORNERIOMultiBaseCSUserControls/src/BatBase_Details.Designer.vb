@@ -103,13 +103,13 @@ Partial Class BatBase_Details
         '
         Me.SplitContainer.Panel1.Controls.Add(Me.PropertyGridEx)
         Me.SplitContainer.Panel1.Controls.Add(Me.HeaderDetails)
-        DirectCast(Me.SplitContainer.Panel1, ComponentFactory.Krypton.Toolkit.KryptonPanel).PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.ControlClient
+        CType(Me.SplitContainer.Panel1, ComponentFactory.Krypton.Toolkit.KryptonPanel).PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.ControlClient
         Me.SplitContainer.Panel1MinSize = 100
         '
         'SplitContainer.Panel2
         '
         Me.SplitContainer.Panel2.Controls.Add(Me.SplitContainerDetails)
-        DirectCast(Me.SplitContainer.Panel2, ComponentFactory.Krypton.Toolkit.KryptonPanel).PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.ControlClient
+        CType(Me.SplitContainer.Panel2, ComponentFactory.Krypton.Toolkit.KryptonPanel).PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.ControlClient
         Me.SplitContainer.Panel2MinSize = 200
         Me.SplitContainer.Size = New System.Drawing.Size(308, 592)
         Me.SplitContainer.SplitterDistance = 200
@@ -127,13 +127,13 @@ Partial Class BatBase_Details
         'SplitContainerDetails.Panel1
         '
         Me.SplitContainerDetails.Panel1.Controls.Add(Me.PanelErrors)
-        DirectCast(Me.SplitContainerDetails.Panel1, ComponentFactory.Krypton.Toolkit.KryptonPanel).PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.ControlClient
+        CType(Me.SplitContainerDetails.Panel1, ComponentFactory.Krypton.Toolkit.KryptonPanel).PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.ControlClient
         Me.SplitContainerDetails.Panel1MinSize = 100
         '
         'SplitContainerDetails.Panel2
         '
         Me.SplitContainerDetails.Panel2.Controls.Add(Me.GMapViewer)
-        DirectCast(Me.SplitContainerDetails.Panel2, ComponentFactory.Krypton.Toolkit.KryptonPanel).PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.ControlClient
+        CType(Me.SplitContainerDetails.Panel2, ComponentFactory.Krypton.Toolkit.KryptonPanel).PanelBackStyle = ComponentFactory.Krypton.Toolkit.PaletteBackStyle.ControlClient
         Me.SplitContainerDetails.Panel2MinSize = 100
         Me.SplitContainerDetails.Size = New System.Drawing.Size(308, 387)
         Me.SplitContainerDetails.SplitterDistance = 182
@@ -200,7 +200,7 @@ Partial Class BatBase_Details
         Me.GMapViewer.IsShowRaster = False
         Me.GMapViewer.IsShowToolTips = False
         Me.GMapViewer.Location = New System.Drawing.Point(0, 0)
-        Me.GMapViewer.MapFunction = NORNERIO.Standard.GIS.GMapViewer.eMapFunction.kMapfunction_View
+        Me.GMapViewer.MapFunction = NORNERIO.Standard.GIS.GMapViewer.eMapFunction.Pan
         Me.GMapViewer.Name = "GMapViewer"
         Me.GMapViewer.Size = New System.Drawing.Size(308, 200)
         Me.GMapViewer.StatusBarVisible = False

@@ -211,7 +211,7 @@ Public Class BatBase_Details
 
         With GMapViewer
             .ZoomToPoint(xWGS84, yWGS84)
-            .RefreshMap()
+            .RefreshMap(False)
             .ResumeLayout(True)
             .Refresh()
         End With
@@ -568,7 +568,7 @@ Public Class BatBase_Details
                 .AddGeometrie("BatBase_Flugstrecke", _Beringungen.Flugstrecke(), 4326)
             End If
             .ZoomToGeometries()
-            .RefreshMap()
+            .RefreshMap(False)
             .ResumeLayout(True)
             .Refresh()
         End With

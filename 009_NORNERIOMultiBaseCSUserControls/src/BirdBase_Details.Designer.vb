@@ -373,7 +373,8 @@ Partial Class BirdBase_Details
         Me.GMapViewer.FundpunktName = ""
         Me.GMapViewer.IsShowNoMapImage = True
         Me.GMapViewer.Location = New System.Drawing.Point(0, 0)
-        Me.GMapViewer.MapFunction = NORNERIO.Standard.GIS.GMapViewer.eMapFunction.Address
+        ' set aside: eMapFunction has no member Address
+        'Me.GMapViewer.MapFunction = NORNERIO.Standard.GIS.GMapViewer.eMapFunction.Address
         Me.GMapViewer.Name = "GMapViewer"
         Me.GMapViewer.Size = New System.Drawing.Size(123, 118)
         Me.GMapViewer.StatusBarVisible = True

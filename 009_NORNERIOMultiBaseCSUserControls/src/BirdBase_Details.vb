@@ -291,13 +291,13 @@ Public Class BirdBase_Details
         End With
 
         lMenu = 1
-        Call _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenu_Modus, cMenu_Modus_Details.ToString, "Details anzeigen", cMenu_Modus_Details, Nothing, "Details anzeigen", CInt(lMenu), AddressOf Menu_Clicked, Keys.None)
-        Call _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenu_Modus, cMenu_Modus_Errors.ToString, "Fehlerprotokoll anzeigen", cMenu_Modus_Errors, Nothing, "Fehlerprotokoll anzeigen", CInt(lMenu), AddressOf Menu_Clicked, Keys.None)
+        Call _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenu_Modus, cMenu_Modus_Details.ToString, "Details anzeigen", cMenu_Modus_Details, Nothing, "Details anzeigen", CType(lMenu, ToolStripItemDisplayStyle), AddressOf Menu_Clicked)
+        Call _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenu_Modus, cMenu_Modus_Errors.ToString, "Fehlerprotokoll anzeigen", cMenu_Modus_Errors, Nothing, "Fehlerprotokoll anzeigen", CType(lMenu, ToolStripItemDisplayStyle), AddressOf Menu_Clicked)
         Call _App.NetObjects.Controls.AddToolStripSeparator(_ContextMenu_Modus, "", Nothing)
-        Call _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenu_Modus, cMenu_Modus_Logs.ToString, "Änderungsprotokoll anzeigen", cMenu_Modus_Logs, Nothing, "Änderungsprotokoll anzeigen", CInt(lMenu), AddressOf Menu_Clicked, Keys.None)
-        Call _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenu_Modus, cMenu_Modus_Briefe.ToString, "Briefe anzeigen", cMenu_Modus_Briefe, Nothing, "Briefe anzeigen", CInt(lMenu), AddressOf Menu_Clicked, Keys.None)
-        Call _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenu_Modus, cMenu_Modus_Map.ToString, "Karte anzeigen", cMenu_Modus_Map, Nothing, "Karte anzeigen", CInt(lMenu), AddressOf Menu_Clicked, Keys.None)
-        Call _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenu_Modus, cMenu_Modus_NoData.ToString, "Keine weiteren Daten anzeigen", cMenu_Modus_NoData, Nothing, "Keine weiteren Daten anzeigen", CInt(lMenu), AddressOf Menu_Clicked, Keys.None)
+        Call _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenu_Modus, cMenu_Modus_Logs.ToString, "Änderungsprotokoll anzeigen", cMenu_Modus_Logs, Nothing, "Änderungsprotokoll anzeigen", CType(lMenu, ToolStripItemDisplayStyle), AddressOf Menu_Clicked)
+        Call _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenu_Modus, cMenu_Modus_Briefe.ToString, "Briefe anzeigen", cMenu_Modus_Briefe, Nothing, "Briefe anzeigen", CType(lMenu, ToolStripItemDisplayStyle), AddressOf Menu_Clicked)
+        Call _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenu_Modus, cMenu_Modus_Map.ToString, "Karte anzeigen", cMenu_Modus_Map, Nothing, "Karte anzeigen", CType(lMenu, ToolStripItemDisplayStyle), AddressOf Menu_Clicked)
+        Call _App.NetObjects.Controls.AddToolStripMenuItem(_ContextMenu_Modus, cMenu_Modus_NoData.ToString, "Keine weiteren Daten anzeigen", cMenu_Modus_NoData, Nothing, "Keine weiteren Daten anzeigen", CType(lMenu, ToolStripItemDisplayStyle), AddressOf Menu_Clicked)
 
     End Sub
 
@@ -492,9 +492,9 @@ Public Class BirdBase_Details
 
                     End Select
 
-                    If .Beringung.Ort.IsOrtstyp(clsEnums.eOrtstyp.Standard) Then
+                    If .Beringung.Ort.IsOrtstyp(clsEnums.eOrtstypen.BirdBase_Referenzort) Then
                         PropertyGridEx.Items.Add("Ort: Status", "BirdBase: Referenzort", True, sText1, "", True)
-                    ElseIf .Beringung.Ort.IsOrtstyp(clsEnums.eOrtstyp.BirdBase) Then
+                    ElseIf .Beringung.Ort.IsOrtstyp(clsEnums.eOrtstypen.BirdBase_Fundort) Then
                         PropertyGridEx.Items.Add("Ort: Status", "BirdBase: Fundort" & sColored, True, sText1, "", True)
                     End If
                 End If
@@ -534,7 +534,7 @@ Public Class BirdBase_Details
             ' The Zentrale is appended to the finder only when the finder's person type is
             ' Beringer.
             Select Case Wiederfund.Beobachter_ID_Personentyp
-                Case clsEnums.ePersonentyp.Beringer
+                Case clsEnums.ePersonentyp.BirdBase_Beringer
                     sColored = Wiederfund.Beobachter_Zentrale
             End Select
 
@@ -559,9 +559,9 @@ Public Class BirdBase_Details
 
                 End Select
 
-                If Wiederfund.Ort.IsOrtstyp(clsEnums.eOrtstyp.Standard) Then
+                If Wiederfund.Ort.IsOrtstyp(clsEnums.eOrtstypen.BirdBase_Referenzort) Then
                     PropertyGridEx.Items.Add("Ort: Status", "BirdBase: Referenzort", True, sText1, "", True)
-                ElseIf Wiederfund.Ort.IsOrtstyp(clsEnums.eOrtstyp.BirdBase) Then
+                ElseIf Wiederfund.Ort.IsOrtstyp(clsEnums.eOrtstypen.BirdBase_Fundort) Then
                     PropertyGridEx.Items.Add("Ort: Status", "BirdBase: Fundort" & sColored, True, sText1, "", True)
                 End If
             Else
@@ -815,7 +815,8 @@ Public Class BirdBase_Details
         With GridGroupingLogs
             .AppTitle = _App.Version.AppTitle
             .RegistryName = cRegistryName
-            .RegistryType = clsGridGroupingEx.eRegistryType.Persönlich
+            ' set aside: GridGroupingEx.RegistryType is a String key; clsGridGroupingEx.eRegistryType exists nowhere
+            '.RegistryType = clsGridGroupingEx.eRegistryType.Persönlich
             .IsReadOnly = True
             .IsUseAutoColumnWidths = True
             .AllowUserResizeRows = False

@@ -92,20 +92,20 @@ Partial Public Class Fischkataster
 
             ' Here, too, Or evaluates both sides, and InCache alone decides whether the table is
             ' rebuilt.
-            If txtObereFischereibehoerde.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.OberfischereiBehoerde) = False Then
+            If txtObereFischereibehoerde.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Fischkataster_ObereFischereibehoerde) = False Then
                 DisplayMembers.Clear()
-                DisplayMembers.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.OberfischereiBehoerde))
+                DisplayMembers.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Fischkataster_ObereFischereibehoerde))
                 With txtObereFischereibehoerde
                     .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.OberfischereiBehoerde, True), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.OberfischereiBehoerde), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.OberfischereiBehoerde), DisplayMembers)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Fischkataster_ObereFischereibehoerde, True), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Fischkataster_ObereFischereibehoerde), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Fischkataster_ObereFischereibehoerde), DisplayMembers)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtObereFischereibehoerde.DataTable, clsComboBoxDatasets.eComboDatasetTyp.OberfischereiBehoerde)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtObereFischereibehoerde.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Fischkataster_ObereFischereibehoerde)
             End If
 
-            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtObereFischereibehoerde.DataTable, clsComboBoxDatasets.eComboDatasetTyp.OberfischereiBehoerde, sValue) = False Then _App.NetObjects.ComboBoxDatasets.AddValue(txtObereFischereibehoerde.DataTable, clsComboBoxDatasets.eComboDatasetTyp.OberfischereiBehoerde, sValue)
+            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtObereFischereibehoerde.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Fischkataster_ObereFischereibehoerde, sValue) = False Then _App.NetObjects.ComboBoxDatasets.AddValue(txtObereFischereibehoerde.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Fischkataster_ObereFischereibehoerde, sValue)
             If txtObereFischereibehoerde.MustRefresh Then txtObereFischereibehoerde.Refresh()
 
             txtObereFischereibehoerde.Value = sValue
@@ -117,20 +117,20 @@ Partial Public Class Fischkataster
             If sValue.Trim = "" Then sValue = "0"
             If IsNumber(sValue.Trim) = False Then sValue = "0"
 
-            If txtAnlass.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Anlass) = False Then
+            If txtAnlass.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Fischkataster_Anlass) = False Then
                 DisplayMembers.Clear()
-                DisplayMembers.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Anlass))
+                DisplayMembers.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Fischkataster_Anlass))
                 With txtAnlass
                     .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Anlass, True), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Anlass), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Anlass), DisplayMembers)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Fischkataster_Anlass, True), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Fischkataster_Anlass), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Fischkataster_Anlass), DisplayMembers)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtAnlass.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Anlass)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtAnlass.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Fischkataster_Anlass)
             End If
 
-            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtAnlass.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Anlass, sValue) = False Then _App.NetObjects.ComboBoxDatasets.AddValue(txtAnlass.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Anlass, sValue)
+            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtAnlass.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Fischkataster_Anlass, sValue) = False Then _App.NetObjects.ComboBoxDatasets.AddValue(txtAnlass.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Fischkataster_Anlass, sValue)
             If txtAnlass.MustRefresh Then txtAnlass.Refresh()
 
             txtAnlass.Value = sValue
@@ -203,20 +203,20 @@ Partial Public Class Fischkataster
             If sValue.Trim = "" Then sValue = "0"
             If IsNumber(sValue.Trim) = False Then sValue = "0"
 
-            If txtStromart.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Stromart) = False Then
+            If txtStromart.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Fischkataster_Stromart) = False Then
                 DisplayMembers.Clear()
-                DisplayMembers.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Stromart))
+                DisplayMembers.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Fischkataster_Stromart))
                 With txtStromart
                     .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Stromart, True), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Stromart), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Stromart), DisplayMembers)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Fischkataster_Stromart, True), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Fischkataster_Stromart), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Fischkataster_Stromart), DisplayMembers)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtStromart.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Stromart)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtStromart.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Fischkataster_Stromart)
             End If
 
-            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtStromart.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Stromart, sValue) = False Then _App.NetObjects.ComboBoxDatasets.AddValue(txtStromart.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Stromart, sValue)
+            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtStromart.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Fischkataster_Stromart, sValue) = False Then _App.NetObjects.ComboBoxDatasets.AddValue(txtStromart.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Fischkataster_Stromart, sValue)
             If txtStromart.MustRefresh Then txtStromart.Refresh()
 
             txtStromart.Value = sValue
@@ -226,20 +226,20 @@ Partial Public Class Fischkataster
             If sValue.Trim = "" Then sValue = "0"
             If IsNumber(sValue.Trim) = False Then sValue = "0"
 
-            If txtErfassungstyp.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Erfassungstyp) = False Then
+            If txtErfassungstyp.DataTable Is Nothing Or _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Fischkataster_Erfassungstyp) = False Then
                 DisplayMembers.Clear()
-                DisplayMembers.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Erfassungstyp))
+                DisplayMembers.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Fischkataster_Erfassungstyp))
                 With txtErfassungstyp
                     .Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
                     .OwnerForm = Me.ParentForm
-                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Erfassungstyp, True), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Erfassungstyp), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Erfassungstyp), DisplayMembers)
+                    .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Fischkataster_Erfassungstyp, True), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Fischkataster_Erfassungstyp), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Fischkataster_Erfassungstyp), DisplayMembers)
                     .IsShowAllIfOnlyOneLeft = True
                 End With
             Else
-                _App.NetObjects.ComboBoxDatasets.ClearValues(txtErfassungstyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Erfassungstyp)
+                _App.NetObjects.ComboBoxDatasets.ClearValues(txtErfassungstyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Fischkataster_Erfassungstyp)
             End If
 
-            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtErfassungstyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Erfassungstyp, sValue) = False Then _App.NetObjects.ComboBoxDatasets.AddValue(txtErfassungstyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Erfassungstyp, sValue)
+            If _App.NetObjects.ComboBoxDatasets.ContainsValue(txtErfassungstyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Fischkataster_Erfassungstyp, sValue) = False Then _App.NetObjects.ComboBoxDatasets.AddValue(txtErfassungstyp.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Fischkataster_Erfassungstyp, sValue)
             If txtErfassungstyp.MustRefresh Then txtErfassungstyp.Refresh()
 
             txtErfassungstyp.Value = sValue

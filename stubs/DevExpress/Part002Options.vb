@@ -48,7 +48,7 @@ End Namespace
 
 Namespace DevExpress.XtraTreeList
 
-    Public Class TreeListOptionsBehavior
+    Partial Public Class TreeListOptionsBehavior
         Private ReadOnly _Tree As TreeList
         Friend Sub New(Tree As TreeList)
             _Tree = Tree
@@ -70,7 +70,7 @@ Namespace DevExpress.XtraTreeList
         Public Property MultiSelect As Boolean
     End Class
 
-    Public Class TreeListOptionsView
+    Partial Public Class TreeListOptionsView
         Private ReadOnly _Tree As TreeList
         Friend Sub New(Tree As TreeList)
             _Tree = Tree

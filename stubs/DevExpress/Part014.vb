@@ -89,8 +89,8 @@ Namespace DevExpress.XtraEditors.Controls
                 Return _CheckState
             End Get
             Set(value As System.Windows.Forms.CheckState)
-                _CheckState = value
-                Owner?.Invalidate()
+                Dim Old = _CheckState : _CheckState = value
+                Owner?.Invalidate() : TryCast(Owner, CheckedListBoxControl)?.RaiseItemCheck(CType(Owner, CheckedListBoxControl).Items.IndexOf(Me), value, Old)
             End Set
         End Property
 

@@ -10,7 +10,7 @@ Namespace DevEx
 Partial Public Class frmAssiAnalysis
     Inherits Standard.Controls.DevEx.frmBase
 
-    Private _AnalysisType As BaseClasses.clsEnums.eAnalysisType = BaseClasses.clsEnums.eAnalysisType.Karte
+    Private _AnalysisType As BaseClasses.clsEnums.eAnalysisType = BaseClasses.clsEnums.eAnalysisType.Nicht_Festgelegt
 
     ' Registry
 
@@ -421,31 +421,31 @@ Partial Public Class frmAssiAnalysis
         With cboRasterIntersectsMode
             .Clear()
             .AddItem(CInt(BaseClasses.clsEnums.eRasterfrequenzIntersectsMode.Intersects), "Geschnittene Raster")
-            .AddItem(CInt(BaseClasses.clsEnums.eRasterfrequenzIntersectsMode.Intersects25), "Geschnittene Raster (mind. 25% enthalten)")
-            .AddItem(CInt(BaseClasses.clsEnums.eRasterfrequenzIntersectsMode.Intersects50), "Geschnittene Raster (mind. 50% enthalten)")
-            .AddItem(CInt(BaseClasses.clsEnums.eRasterfrequenzIntersectsMode.Intersects75), "Geschnittene Raster (mind. 75% enthalten)")
-            .AddItem(CInt(BaseClasses.clsEnums.eRasterfrequenzIntersectsMode.Inside), "Komplett enthaltene Raster")
+            .AddItem(CInt(BaseClasses.clsEnums.eRasterfrequenzIntersectsMode.Intersects_25), "Geschnittene Raster (mind. 25% enthalten)")
+            .AddItem(CInt(BaseClasses.clsEnums.eRasterfrequenzIntersectsMode.Intersects_50), "Geschnittene Raster (mind. 50% enthalten)")
+            .AddItem(CInt(BaseClasses.clsEnums.eRasterfrequenzIntersectsMode.Intersects_75), "Geschnittene Raster (mind. 75% enthalten)")
+            .AddItem(CInt(BaseClasses.clsEnums.eRasterfrequenzIntersectsMode.Intersects_100), "Komplett enthaltene Raster")
         End With
 
         ' Only these three grid types can be chosen, so a stored Raster value outside them has no
         ' matching item.
         With cboRaster_Raster
             .Clear()
-            .AddItem(CInt(Standard.GIS.clsFunctions.eRasterType.TK25), "TK 25")
-            .AddItem(CInt(Standard.GIS.clsFunctions.eRasterType.LAEA10), "LAEA 10")
-            .AddItem(CInt(Standard.GIS.clsFunctions.eRasterType.LAEA1), "LAEA 1")
+            .AddItem(CInt(Standard.GIS.clsFunctions.eRasterType.Germany_TK_25), "TK 25")
+            .AddItem(CInt(Standard.GIS.clsFunctions.eRasterType.Germany_ETRS_LAEA_10), "LAEA 10")
+            .AddItem(CInt(Standard.GIS.clsFunctions.eRasterType.Germany_ETRS_LAEA_1), "LAEA 1")
         End With
 
         ' The precision items run from finest to coarsest, and their enum values are what
         ' RasterGenauigkeit stores.
         With cboRasterGenauigkeit_Raster
             .Clear()
-            .AddItem(CInt(BaseClasses.clsEnums.eToleranz.Tol256), "Raster 256-tel Quadrant")
-            .AddItem(CInt(BaseClasses.clsEnums.eToleranz.Tol64), "Raster 64-tel Quadrant")
-            .AddItem(CInt(BaseClasses.clsEnums.eToleranz.Tol16), "Raster 16-tel Quadrant")
-            .AddItem(CInt(BaseClasses.clsEnums.eToleranz.Tol4), "Raster 4-tel Quadrant")
-            .AddItem(CInt(BaseClasses.clsEnums.eToleranz.TolViertel), "Raster Quadrant")
-            .AddItem(CInt(BaseClasses.clsEnums.eToleranz.TolUTM10x10), "Raster-Element (MTB)")
+            .AddItem(CInt(BaseClasses.clsEnums.eToleranz.genau_100_bis_500_m), "Raster 256-tel Quadrant")
+            .AddItem(CInt(BaseClasses.clsEnums.eToleranz.genau_500_bis_1000_m), "Raster 64-tel Quadrant")
+            .AddItem(CInt(BaseClasses.clsEnums.eToleranz.Raster_16tel_Quadrant), "Raster 16-tel Quadrant")
+            .AddItem(CInt(BaseClasses.clsEnums.eToleranz.Raster_4tel_Quadrant), "Raster 4-tel Quadrant")
+            .AddItem(CInt(BaseClasses.clsEnums.eToleranz.Raster_Quadrant), "Raster Quadrant")
+            .AddItem(CInt(BaseClasses.clsEnums.eToleranz.Raster_MTB), "Raster-Element (MTB)")
         End With
 
         ' Layout
@@ -464,11 +464,11 @@ Partial Public Class frmAssiAnalysis
 
         ' The map region defaults to NichtDefiniert, while the grid region defaults to the
         ' application's own Bundesland.
-        cboBundesland.Bundesland = CType(Application.NetObjects.Registry.Get34uFormSetting(cApplicationName, cRegistryName, "Bundesland", Standard.BaseClasses.Enums.eBundeslaender.NichtDefiniert), Standard.BaseClasses.Enums.eBundeslaender)
+        cboBundesland.Bundesland = CType(Application.NetObjects.Registry.Get34uFormSetting(cApplicationName, cRegistryName, "Bundesland", Standard.BaseClasses.Enums.eBundeslaender.None), Standard.BaseClasses.Enums.eBundeslaender)
         cboBundesland_Raster.Bundesland = CType(Application.NetObjects.Registry.Get34uFormSetting(cApplicationName, cRegistryName, "Bundesland_Raster", CInt(Application.System.Bundesland)), Standard.BaseClasses.Enums.eBundeslaender)
         ' The stored value is passed through CInt and then CStr so it is in the same integer text
         ' form as the item values, which are added as CInt of the enum.
-        cboArtenTyp.Value = CStr(CInt(Application.NetObjects.Registry.Get34uFormSetting(cApplicationName, cRegistryName, "ArtenTyp", BaseClasses.clsEnums.eArtenTyp.LR_Brutvogelart)))
+        cboArtenTyp.Value = CStr(CInt(Application.NetObjects.Registry.Get34uFormSetting(cApplicationName, cRegistryName, "ArtenTyp", 1))) ' no eArtenTyp (LR_Brutvogelart) in this version: the first row of tblArtenTyp
 
         'Synoneme für die Rasterfrequenzliste verdichten oder nicht
         chkJoinSynonymeRasterfrequenz.Checked = CBool(Application.NetObjects.Registry.Get34uFormSetting(cApplicationName, cRegistryName, "JoinSynonymeRasterfrequenz", 1))

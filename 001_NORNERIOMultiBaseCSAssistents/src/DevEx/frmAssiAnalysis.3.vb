@@ -25,7 +25,7 @@ Partial Public Class frmAssiAnalysis
     WizardControl.SeitenfolgeLeeren()
 
     Select Case _AnalysisType
-      Case BaseClasses.clsEnums.eAnalysisType.ShapeElements
+      Case BaseClasses.clsEnums.eAnalysisType.Gebietsliste
 
         WizardControl.FolgeseiteSetzen(Page_Datasource, Page_ShapeFile)
         WizardControl.FolgeseiteSetzen(Page_ShapeFile, Page_ShapeElements)
@@ -61,7 +61,7 @@ Partial Public Class frmAssiAnalysis
         Page_Rasterfrequenz.AllowNext = False
 
 
-      Case BaseClasses.clsEnums.eAnalysisType.GroupList
+      Case BaseClasses.clsEnums.eAnalysisType.GruppierteArtenliste
 
         WizardControl.FolgeseiteSetzen(Page_Datasource, Page_GroupList)
         WizardControl.FolgeseiteSetzen(Page_GroupList, Page_GroupListOptions)
@@ -79,7 +79,7 @@ Partial Public Class frmAssiAnalysis
         Page_GroupListOptions.AllowNext = False
 
 
-      Case BaseClasses.clsEnums.eAnalysisType.RasterUebersicht
+      Case BaseClasses.clsEnums.eAnalysisType.RangeListe
 
         WizardControl.FolgeseiteSetzen(Page_Datasource, Page_RasterAuswertung)
 
@@ -92,7 +92,7 @@ Partial Public Class frmAssiAnalysis
         Page_RasterAuswertung.AllowNext = False
 
 
-      Case BaseClasses.clsEnums.eAnalysisType.HeightProfileChart
+      Case BaseClasses.clsEnums.eAnalysisType.Orogramm
 
         WizardControl.FolgeseiteSetzen(Page_Datasource, Page_Orogramm)
 
@@ -167,8 +167,8 @@ Partial Public Class frmAssiAnalysis
       Case Page_RasterAuswertung.Name
 
         ' The combination of Germany with LAEA 1 is refused for the raster overview.
-        If Bundesland_Raster = clsFunctions.eBundesland.AKCode_Deutschland AndAlso
-           RasterTyp_Raster = clsFunctions.eRasterType.LAEA1 Then
+        If Bundesland_Raster = Standard.BaseClasses.Enums.eBundeslaender.Deutschland AndAlso
+           RasterTyp_Raster = clsFunctions.eRasterType.Germany_ETRS_LAEA_1 Then
           clsTaskDialog.ZeigeMeldung(Nothing, "Rasterauswahl nicht zulässig", "Bei der Bundeslandauswahl [Deutschland] ist die Rasterauswahl [LAEA 1] nicht zulässig.", cApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
           Return False
         End If
@@ -199,7 +199,7 @@ Partial Public Class frmAssiAnalysis
 
       ' Resets the combo, field list and element list before any check, so a rejected file leaves
       ' none of the previous file's data on the page.
-      cboEPSGShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.None
+      cboEPSGShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.Unbekannt
 
 
       lstGebietsliste_ShapeElements.Items.Clear()
@@ -262,15 +262,15 @@ Partial Public Class frmAssiAnalysis
         If mx < 180 Then
           cboEPSGShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.Geogr_Koordinaten_WGS_84
         ElseIf mx < 3000000 Then
-          cboEPSGShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.DHDN_3_Degree_Gauss_zone_2
+          cboEPSGShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.Gauß_Krueger_Bessel_2_Streifen
         ElseIf mx < 4000000 Then
-          cboEPSGShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.DHDN_3_Degree_Gauss_zone_3
+          cboEPSGShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.Gauß_Krueger_Bessel_3_Streifen
         ElseIf mx < 5000000 Then
-          cboEPSGShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.DHDN_3_Degree_Gauss_zone_4
+          cboEPSGShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.Gauß_Krueger_Bessel_4_Streifen
         ElseIf mx < 6000000 Then
-          cboEPSGShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.DHDN_3_Degree_Gauss_zone_5
+          cboEPSGShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.Gauß_Krueger_Bessel_5_Streifen
         Else
-          cboEPSGShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.ETRS89_UTM_zone_33N_zE_N
+          cboEPSGShape.EPSG = clsCoordinateSystems.eKnownEPSGSystems.UTM_ETRS_89_Zone_33_N_MV
         End If
       End If
 

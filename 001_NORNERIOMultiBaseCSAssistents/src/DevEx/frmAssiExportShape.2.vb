@@ -379,16 +379,16 @@ Partial Public Class frmAssiExportShape
         ' it is reset through ClearValues.
         If txtBatBase_OrtstypAggregieren.DataTable Is Nothing Then
             TableList.Clear()
-            TableList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.OrtstypBatBase))
+            TableList.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Ortstypen))
 
             With txtBatBase_OrtstypAggregieren
-                .Type = FilterTextBox.eType.Combo
+                .Type = FilterTextBox.eType.DropDownList
                 .OwnerForm = Me.ParentForm
-                .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.OrtstypBatBase, True), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.OrtstypBatBase), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.OrtstypBatBase), TableList)
+                .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Ortstypen, True), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Ortstypen), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Ortstypen), TableList)
 
             End With
         Else
-            _App.NetObjects.ComboBoxDatasets.ClearValues(txtBatBase_OrtstypAggregieren.DataTable, clsComboBoxDatasets.eComboDatasetTyp.OrtstypBatBase)
+            _App.NetObjects.ComboBoxDatasets.ClearValues(txtBatBase_OrtstypAggregieren.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Ortstypen)
 
         End If
         ' Converting through CInt and back to a string normalises the stored value, so "07"
@@ -399,14 +399,14 @@ Partial Public Class frmAssiExportShape
         With cboBeringung
             .IsSorted = False
             .Clear()
-            .AddItem(clsEnums.eBatBaseZeitraum.Beides, "Sommer und Winter", , Nothing)
+            .AddItem(clsEnums.eBatBaseZeitraum.Sommer_und_Winter, "Sommer und Winter", , Nothing)
             .AddItem(clsEnums.eBatBaseZeitraum.Sommer, "Sommer", , Nothing)
             .AddItem(clsEnums.eBatBaseZeitraum.Winter, "Winter", , Nothing)
         End With
         With cboWiederfund
             .IsSorted = False
             .Clear()
-            .AddItem(clsEnums.eBatBaseZeitraum.Beides, "Sommer und Winter", , Nothing)
+            .AddItem(clsEnums.eBatBaseZeitraum.Sommer_und_Winter, "Sommer und Winter", , Nothing)
             .AddItem(clsEnums.eBatBaseZeitraum.Sommer, "Sommer", , Nothing)
             .AddItem(clsEnums.eBatBaseZeitraum.Winter, "Winter", , Nothing)
         End With

@@ -133,7 +133,7 @@ Partial Public Class frmAssiExportShape
             Case eExportAssiType.MDB_Beobachtungen
                 ' For Access, the dialog is shown directly here, and Cancel is set to True
                 ' afterwards. The ByRef title and filter stay unset for this type.
-                Me.txtShapeFile.ShowFileDialog(EingabeFileDialog.eDialogType.Speichern, "Microsoft Access-Datenbank exportieren", Me.txtShapeFile.Value, "Microsoft Access-Datenbank (*.mdb)|*.mdb", 1, False)
+                Me.txtShapeFile.ShowFileDialog(EingabeFileDialog.eDialogType.SaveFileDialog, "Microsoft Access-Datenbank exportieren", Me.txtShapeFile.Value, "Microsoft Access-Datenbank (*.mdb)|*.mdb", 1, False)
                 Cancel = True
 
             Case eExportAssiType.PictureDocuments

@@ -167,7 +167,7 @@ Partial Public Class frmAssiExportShape
       Case eExportAssiType.Shape_Raster
         _App.System.ShowHelp(BaseClasses.clsEnums.eHelpContext.Export_Raster_Shape_Datei, "")
       Case eExportAssiType.Shape_BatBase
-        _App.System.ShowHelp(BaseClasses.clsEnums.eHelpContext.Fledermäuse_Export_ShapeFile, "")
+        _App.System.ShowHelp(BaseClasses.clsEnums.eHelpContext.Export_Shape_Datei_BatBase, "")
       Case eExportAssiType.XML_Beobachtungen_GPX, eExportAssiType.XML_Beobachtungen_Samson, _
            eExportAssiType.PictureDocuments, eExportAssiType.GeoPackage_Beobachtungen, _
            eExportAssiType.GeoPackage_Orte

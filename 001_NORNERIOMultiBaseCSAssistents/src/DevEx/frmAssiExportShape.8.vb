@@ -50,6 +50,9 @@ Partial Public Class frmAssiExportShape
         Flugstrecken_Beringung_Wiederfund
         Orte_Single
         Orte_Transponiert
+        Beringung_Totfunde
+        BaseArt
+        BaseArtGruppe
     End Enum
 
     Public Enum eExportType_Transponierte_Liste As Integer

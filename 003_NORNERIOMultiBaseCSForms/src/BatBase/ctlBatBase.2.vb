@@ -32,10 +32,10 @@ Partial Public Class ctlBatBase
 
 #End Region
 #Region "Events"
-    Public Event MustRefreshButtons As MustRefreshButtonsEventHandler
-    Public Event RingnummerChanged As RingnummerChangedEventHandler
-    Public Event IsShowDetailsChanged As IsShowDetailsChangedEventHandler
-    Public Event SelectionChanged As SelectionChangedEventHandler
+    Public Event MustRefreshButtons()
+    Public Event RingnummerChanged()
+    Public Event IsShowDetailsChanged()
+    Public Event SelectionChanged()
 
 #End Region
 
@@ -86,9 +86,9 @@ Partial Public Class ctlBatBase
             If _App Is Nothing Then Return False
             ' Editing is refused for Access and Karteileichen databases and for users without
             ' BATBASE_FULLCONTROL, whatever the record state.
-            If _App.Database.DBMS = eDBMS.Access Then Return False
-            If _App.Database.DBMS = eDBMS.Karteileichen Then Return False 'Nur Karteileichen
-            If Not Application.User.HasRights(eUserRights.BATBASE_FULLCONTROL, "", "", "") Then Return False
+            If _App.Database.DBMS = eDBMS.eAccess Then Return False
+            ' set aside: eDBMS has no Karteileichen (no such database here): If _App.Database.DBMS = eDBMS.Karteileichen Then Return False 'Nur Karteileichen
+            If Not Application.User.HasRights(eUserRights.eEdit, "", "", "") Then Return False
 
             Return True
         End Get

@@ -8,7 +8,7 @@ Namespace BatBase
     Partial Public Class ctlBatBase
         Inherits UserControl
 
-        Private _ArtDisplayModus As eArtDisplayModus = eArtDisplayModus.Deutsch
+        Private _ArtDisplayModus As eArtDisplayModus = eArtDisplayModus.Art_Deutsch
 
         Private _LoadInProgress As Boolean = False
         Private _SelectionInProgress As Boolean = False
@@ -22,6 +22,7 @@ Namespace BatBase
         Private _IsInit As Boolean = False
 
         Private _Filter_Ringnummer As String = ""
+        Private _Filter_Ringnummer_Wildcards As Boolean
 
         Private WithEvents _ContextMenu_Beringungsdatum As New ContextMenuStrip
         Private WithEvents _ContextMenu_DataGridView As New ContextMenuStrip
@@ -36,13 +37,13 @@ Namespace BatBase
 
             Select Case Me.ArtDisplayModus
 
-                Case eArtDisplayModus.Deutsch
+                Case eArtDisplayModus.Art_Deutsch
 
-                    Me.ArtDisplayModus = eArtDisplayModus.Wissenschaftlich
+                    Me.ArtDisplayModus = eArtDisplayModus.Art_Wissenschaftlich
 
-                Case eArtDisplayModus.Wissenschaftlich
+                Case eArtDisplayModus.Art_Wissenschaftlich
 
-                    Me.ArtDisplayModus = eArtDisplayModus.Deutsch
+                    Me.ArtDisplayModus = eArtDisplayModus.Art_Deutsch
 
                 ' An unexpected mode is left unchanged, but the species list below is still
                 ' cleared and checked again.
@@ -77,7 +78,7 @@ Namespace BatBase
 
             ' The cast to the Syncfusion grouping TableDescriptor exposes RecordFilters. Clearing
             ' that collection removes the filters set through the filter bar.
-            CType(Me.GridGroupingControl.TableDescriptor, Syncfusion.Grouping.TableDescriptor).RecordFilters.Clear()
+            Me.GridGroupingControl.TableDescriptor.RecordFilters.Clear()
 
         End Sub
 

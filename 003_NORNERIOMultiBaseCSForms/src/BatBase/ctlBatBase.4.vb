@@ -86,7 +86,7 @@ Partial Public Class ctlBatBase
                 ' sides are upper-cased to match the ring number regardless of case. Other systems
                 ' compare it directly.
                 Select Case _App.Database.DBMS
-                    Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.PostgreSQL, NORNERIO.Standard.BaseClasses.Enums.eDBMS.SQLite
+                    Case NORNERIO.Standard.BaseClasses.Enums.eDBMS.ePostGreSQL, NORNERIO.Standard.BaseClasses.Enums.eDBMS.eSQLite
                         ' Doubling single quotes keeps the ring number a single SQL string
                         ' literal, so a ring number like O'1 becomes 'O''1'.
                         BatBaseFunctions.UpdateZusatzData("UPPER(Ringnummer)=UPPER('" & _Beringungen.Ringnummer.Replace("'", "''") & "')", False, True, Nothing)
@@ -523,9 +523,9 @@ Partial Public Class ctlBatBase
             .AllowEdit = False
             ' All four geometry types are cleared so nothing from an earlier display remains.
             .ClearGeometries(clsMap.eGeometrieTypes.Fundpunkt)
-            .ClearGeometries(clsMap.eGeometrieTypes.Linie)
-            .ClearGeometries(clsMap.eGeometrieTypes.Flaeche)
-            .ClearGeometries(clsMap.eGeometrieTypes.Punkt)
+            .ClearGeometries(clsMap.eGeometrieTypes.Lines)
+            .ClearGeometries(clsMap.eGeometrieTypes.Polygons)
+            .ClearGeometries(clsMap.eGeometrieTypes.Points)
 
             If Flugstrecke Is Nothing Then
                 ' With both points, the ringing is drawn red and the recovery blue. Both use SRID

@@ -14,7 +14,7 @@ Partial Public Class ctlBatBase
 
         ' Without edit rights the dialog never opens. An empty reason from HasRights is replaced
         ' with a default message.
-        If Not Application.User.HasRights(clsEnums.eUserRights.Edit, "", myRights, "") Then
+        If Not Application.User.HasRights(clsEnums.eUserRights.eEdit, "", myRights, "") Then
             If myRights.Trim = "" Then
                 myRights = "Sie besitzen keine Berechtigung für diese Aktion."
             End If
@@ -59,7 +59,7 @@ Partial Public Class ctlBatBase
 
     Public Sub ShowInMap_Flugstrecke()
         Dim myBeobachtungGeometry As NetTopologySuite.Geometries.Geometry
-        Dim myLine As NORNERIO.MultiBaseCS.Interfaces.Interfaces.IBeobachtungLineStrings
+        Dim myLine As NetTopologySuite.Geometries.Geometry
 
         If _Beringungen Is Nothing Then Exit Sub
 
@@ -98,7 +98,7 @@ Partial Public Class ctlBatBase
     Public Sub Wiederfund_Duplicate(GUID_Daten As String)
         Dim myRights As String = ""
 
-        If Not Application.User.HasRights(clsEnums.eUserRights.Add, "", myRights, "") Then
+        If Not Application.User.HasRights(clsEnums.eUserRights.eAddNew, "", myRights, "") Then
             If myRights.Trim = "" Then
                 myRights = "Sie besitzen keine Berechtigung für diese Aktion."
             End If
@@ -153,7 +153,7 @@ Partial Public Class ctlBatBase
         Dim myIsNewBeringung As Boolean = False
         Dim myRights As String = ""
 
-        If Not Application.User.HasRights(clsEnums.eUserRights.Add, "", myRights, "") Then
+        If Not Application.User.HasRights(clsEnums.eUserRights.eAddNew, "", myRights, "") Then
             If myRights.Trim = "" Then
                 myRights = "Sie besitzen keine Berechtigung für diese Aktion."
             End If
@@ -227,7 +227,7 @@ Partial Public Class ctlBatBase
     Public Sub Wiederfund_Edit(GUID_Daten As String)
         Dim myRights As String = ""
 
-        If Not Application.User.HasRights(clsEnums.eUserRights.Edit, "", myRights, "") Then
+        If Not Application.User.HasRights(clsEnums.eUserRights.eEdit, "", myRights, "") Then
             If myRights.Trim = "" Then
                 myRights = "Sie besitzen keine Berechtigung für diese Aktion."
             End If
@@ -334,7 +334,7 @@ Partial Public Class ctlBatBase
         Dim myRingnummer As String = ""
         Dim myRights As String = ""
 
-        If Not Application.User.HasRights(clsEnums.eUserRights.Add, "", myRights, "") Then
+        If Not Application.User.HasRights(clsEnums.eUserRights.eAddNew, "", myRights, "") Then
             If myRights.Trim = "" Then
                 myRights = "Sie besitzen keine Berechtigung für diese Aktion."
             End If

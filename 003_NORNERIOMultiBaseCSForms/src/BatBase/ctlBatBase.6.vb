@@ -66,7 +66,7 @@ Partial Public Class ctlBatBase
         ' record is never rejected for matching its own ring number.
         If _IsNewBeringung And _Beringungen.Beringung_GUID_Daten.Trim = "" Then
             Select Case _App.Database.DBMS
-                Case Enums.eDBMS.Access, Enums.eDBMS.Access2010
+                Case Enums.eDBMS.eAccess, Enums.eDBMS.eAccess
 
                     ' The Access branch wraps both sides in UPPER. The other branch compares
                     ' without it. Single quotes are doubled so the ring number stays inside the
@@ -92,7 +92,7 @@ Partial Public Class ctlBatBase
         ' new ringing, with its own message.
         If _IsNewBeringung And _Beringungen.Beringung_GUID_Daten.Trim = "" Then
             Select Case _App.Database.DBMS
-                Case Enums.eDBMS.Access, Enums.eDBMS.Access2010
+                Case Enums.eDBMS.eAccess, Enums.eDBMS.eAccess
 
                     If _App.NetObjects.Access.DCount(_App.Database.OLEDBConnection, "*", "tblTrash", "UPPER(Ringnummer) LIKE UPPER('" & txtRingnummer.Value.Replace(".", "").Trim.Replace("'", "''") & "') AND ID_AddIn=" & cID_Modul & " AND ID_FundTyp=" & 540, _App.Database.CommandTimeOut, _App.Database.OLEDBTransaction, True) > 0 Then
                         If ShowMessage Then MessageBox.Show("Zu der angegebenen Ringnummer ist bereits eine Beringung im Papierkorb vorhanden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -133,7 +133,7 @@ Partial Public Class ctlBatBase
     ''' </summary>
     Private ReadOnly Property FilterEigenschaften As Boolean
         Get
-            If CtlBatBaseDetails.Filter_GUID_Beobachter & CtlBatBaseDetails.Filter_GUID_Ort & _Filter_Ringnummer = "" And CtlBatBaseDetails.Filter_ID_Art = 0 And CtlBatBaseDetails.Filter_Modus = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eBatBaseFilterModus.eNoFilter Then Return False
+            If CtlBatBaseDetails.Filter_GUID_Beobachter & CtlBatBaseDetails.Filter_GUID_Ort & _Filter_Ringnummer = "" And CtlBatBaseDetails.Filter_ID_Art = 0 And CtlBatBaseDetails.Filter_Modus = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eBatBaseFilterModus.BeringungenUndWiederfunde Then Return False
             Return True
         End Get
     End Property

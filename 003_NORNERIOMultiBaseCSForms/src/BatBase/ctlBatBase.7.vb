@@ -41,27 +41,27 @@ Partial Public Class ctlBatBase
 			' The observer, site and biotope lists are also rebuilt when their dataset has left
 			' the cache. The other lists are rebuilt only when their DataTable is Nothing. Or
 			' evaluates both operands, so InCache is called even when the table is Nothing.
-			If txtBeringer.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.BatBaseBeobachter) Then
+			If txtBeringer.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.BatBase_Beringer) Then
 				lstDisplaymember.Clear()
-				lstDisplaymember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BatBaseBeobachter))
+				lstDisplaymember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BatBase_Beringer))
 
 				With txtBeringer
-					.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DatabasedAutofilter
+					.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
 					.OwnerForm = Me.ParentForm
-					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BatBaseBeobachter, True, 0, cID_Modul, "", ""), _
-								  _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BatBaseBeobachter), _
-								  _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.BatBaseBeobachter), _
+					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BatBase_Beringer, True, 0, cID_Modul, "", ""), _
+								  _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BatBase_Beringer), _
+								  _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.BatBase_Beringer), _
 								  lstDisplaymember)
 					.IsShowAllIfOnlyOneLeft = True
 				End With
 			Else
-				_App.NetObjects.ComboBoxDatasets.ClearValues(txtBeringer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BatBaseBeobachter)
+				_App.NetObjects.ComboBoxDatasets.ClearValues(txtBeringer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BatBase_Beringer)
 			End If
 
 			' The record's stored key is added when the lookup table lacks it, so assigning Value
 			' below can still select it. Keep this step before the assignment.
-			If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBeringer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BatBaseBeobachter, strValue) Then
-				_App.NetObjects.ComboBoxDatasets.AddValue(txtBeringer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BatBaseBeobachter, strValue)
+			If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBeringer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BatBase_Beringer, strValue) Then
+				_App.NetObjects.ComboBoxDatasets.AddValue(txtBeringer.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BatBase_Beringer, strValue)
 			End If
 			If txtBeringer.MustRefresh Then txtBeringer.Refresh()
 			txtBeringer.Value = strValue
@@ -75,25 +75,25 @@ Partial Public Class ctlBatBase
 				strValue = _Beringungen.Beringung_GUID_Ort
 			End If
 
-			If txtOrt.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.BatBaseBeringungsort) Then
+			If txtOrt.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.BatBase_Beringungsorte) Then
 				lstDisplaymember.Clear()
-				lstDisplaymember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BatBaseBeringungsort))
+				lstDisplaymember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BatBase_Beringungsorte))
 
 				With txtOrt
-					.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DatabasedAutofilter
+					.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
 					.OwnerForm = Me.ParentForm
-					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BatBaseBeringungsort, True, 0, cID_Modul, "", ""), _
-								  _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BatBaseBeringungsort), _
-								  _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.BatBaseBeringungsort), _
+					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BatBase_Beringungsorte, True, 0, cID_Modul, "", ""), _
+								  _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BatBase_Beringungsorte), _
+								  _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.BatBase_Beringungsorte), _
 								  lstDisplaymember)
 					.IsShowAllIfOnlyOneLeft = True
 				End With
 			Else
-				_App.NetObjects.ComboBoxDatasets.ClearValues(txtOrt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BatBaseBeringungsort)
+				_App.NetObjects.ComboBoxDatasets.ClearValues(txtOrt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BatBase_Beringungsorte)
 			End If
 
-			If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtOrt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BatBaseBeringungsort, strValue) Then
-				_App.NetObjects.ComboBoxDatasets.AddValue(txtOrt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BatBaseBeringungsort, strValue)
+			If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtOrt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BatBase_Beringungsorte, strValue) Then
+				_App.NetObjects.ComboBoxDatasets.AddValue(txtOrt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BatBase_Beringungsorte, strValue)
 			End If
 			If txtOrt.MustRefresh Then txtOrt.Refresh()
 			txtOrt.Value = strValue
@@ -110,20 +110,20 @@ Partial Public Class ctlBatBase
 				lstDisplaymember.Add("Art_Kuerzel_BatBase")
 
 				With txtArt
-					.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DatabasedAutofilter
+					.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
 					.OwnerForm = Me.ParentForm
-					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Tierarten, True, 0, cID_Modul, "", ""),
-								  _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Tierarten),
-								  _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Tierarten),
+					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Fledermaeuse, True, 0, cID_Modul, "", ""),
+								  _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Fledermaeuse),
+								  _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Fledermaeuse),
 								  lstDisplaymember)
 					.IsShowAllIfOnlyOneLeft = True
 				End With
 			Else
-				_App.NetObjects.ComboBoxDatasets.ClearValues(txtArt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Tierarten)
+				_App.NetObjects.ComboBoxDatasets.ClearValues(txtArt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Fledermaeuse)
 			End If
 
-			If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtArt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Tierarten, strValue) Then
-				_App.NetObjects.ComboBoxDatasets.AddValue(txtArt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Tierarten, strValue)
+			If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtArt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Fledermaeuse, strValue) Then
+				_App.NetObjects.ComboBoxDatasets.AddValue(txtArt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Fledermaeuse, strValue)
 			End If
 			If txtArt.MustRefresh Then txtArt.Refresh()
 			txtArt.Value = strValue
@@ -162,23 +162,23 @@ Partial Public Class ctlBatBase
 
 			If txtAlter.DataTable Is Nothing Then
 				lstDisplaymember.Clear()
-				lstDisplaymember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BatBaseAlter))
+				lstDisplaymember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Alter))
 
 				With txtAlter
-					.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DatabasedAutofilter
+					.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
 					.OwnerForm = Me.ParentForm
-					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BatBaseAlter, True, 0, cID_Modul, "", ""), _
-								  _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BatBaseAlter), _
-								  _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.BatBaseAlter), _
+					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Alter, True, 0, cID_Modul, "", ""), _
+								  _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Alter), _
+								  _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Alter), _
 								  lstDisplaymember)
 					.IsShowAllIfOnlyOneLeft = True
 				End With
 			Else
-				_App.NetObjects.ComboBoxDatasets.ClearValues(txtAlter.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BatBaseAlter)
+				_App.NetObjects.ComboBoxDatasets.ClearValues(txtAlter.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Alter)
 			End If
 
-			If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtAlter.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BatBaseAlter, strValue) Then
-				_App.NetObjects.ComboBoxDatasets.AddValue(txtAlter.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BatBaseAlter, strValue)
+			If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtAlter.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Alter, strValue) Then
+				_App.NetObjects.ComboBoxDatasets.AddValue(txtAlter.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Alter, strValue)
 			End If
 			If txtAlter.MustRefresh Then txtAlter.Refresh()
 			txtAlter.Value = strValue
@@ -189,23 +189,23 @@ Partial Public Class ctlBatBase
 
 			If txtReproduktion.DataTable Is Nothing Then
 				lstDisplaymember.Clear()
-				lstDisplaymember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BatBaseReproduktion))
+				lstDisplaymember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Reproduktion))
 
 				With txtReproduktion
-					.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DatabasedAutofilter
+					.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
 					.OwnerForm = Me.ParentForm
-					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BatBaseReproduktion, True, 0, cID_Modul, "", ""), _
-								  _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BatBaseReproduktion), _
-								  _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.BatBaseReproduktion), _
+					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Reproduktion, True, 0, cID_Modul, "", ""), _
+								  _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Reproduktion), _
+								  _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Reproduktion), _
 								  lstDisplaymember)
 					.IsShowAllIfOnlyOneLeft = True
 				End With
 			Else
-				_App.NetObjects.ComboBoxDatasets.ClearValues(txtReproduktion.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BatBaseReproduktion)
+				_App.NetObjects.ComboBoxDatasets.ClearValues(txtReproduktion.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Reproduktion)
 			End If
 
-			If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtReproduktion.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BatBaseReproduktion, strValue) Then
-				_App.NetObjects.ComboBoxDatasets.AddValue(txtReproduktion.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BatBaseReproduktion, strValue)
+			If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtReproduktion.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Reproduktion, strValue) Then
+				_App.NetObjects.ComboBoxDatasets.AddValue(txtReproduktion.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Reproduktion, strValue)
 			End If
 			If txtReproduktion.MustRefresh Then txtReproduktion.Refresh()
 			txtReproduktion.Value = strValue
@@ -216,23 +216,23 @@ Partial Public Class ctlBatBase
 
 			If txtQuartier.DataTable Is Nothing Then
 				lstDisplaymember.Clear()
-				lstDisplaymember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BatBaseQuartiertyp))
+				lstDisplaymember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Quartiertyp))
 
 				With txtQuartier
-					.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DatabasedAutofilter
+					.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
 					.OwnerForm = Me.ParentForm
-					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BatBaseQuartiertyp, True, 0, cID_Modul, "", ""), _
-								  _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BatBaseQuartiertyp), _
-								  _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.BatBaseQuartiertyp), _
+					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Quartiertyp, True, 0, cID_Modul, "", ""), _
+								  _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Quartiertyp), _
+								  _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Quartiertyp), _
 								  lstDisplaymember)
 					.IsShowAllIfOnlyOneLeft = True
 				End With
 			Else
-				_App.NetObjects.ComboBoxDatasets.ClearValues(txtQuartier.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BatBaseQuartiertyp)
+				_App.NetObjects.ComboBoxDatasets.ClearValues(txtQuartier.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Quartiertyp)
 			End If
 
-			If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtQuartier.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BatBaseQuartiertyp, strValue) Then
-				_App.NetObjects.ComboBoxDatasets.AddValue(txtQuartier.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BatBaseQuartiertyp, strValue)
+			If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtQuartier.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Quartiertyp, strValue) Then
+				_App.NetObjects.ComboBoxDatasets.AddValue(txtQuartier.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Quartiertyp, strValue)
 			End If
 			If txtQuartier.MustRefresh Then txtQuartier.Refresh()
 			txtQuartier.Value = strValue
@@ -243,23 +243,23 @@ Partial Public Class ctlBatBase
 
 			If txtHabitat.DataTable Is Nothing Then
 				lstDisplaymember.Clear()
-				lstDisplaymember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BatBaseHabitat))
+				lstDisplaymember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Habitat))
 
 				With txtHabitat
-					.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DatabasedAutofilter
+					.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
 					.OwnerForm = Me.ParentForm
-					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BatBaseHabitat, True, 0, cID_Modul, "", ""), _
-								  _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BatBaseHabitat), _
-								  _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.BatBaseHabitat), _
+					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Habitat, True, 0, cID_Modul, "", ""), _
+								  _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Habitat), _
+								  _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Habitat), _
 								  lstDisplaymember)
 					.IsShowAllIfOnlyOneLeft = True
 				End With
 			Else
-				_App.NetObjects.ComboBoxDatasets.ClearValues(txtHabitat.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BatBaseHabitat)
+				_App.NetObjects.ComboBoxDatasets.ClearValues(txtHabitat.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Habitat)
 			End If
 
-			If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtHabitat.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BatBaseHabitat, strValue) Then
-				_App.NetObjects.ComboBoxDatasets.AddValue(txtHabitat.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BatBaseHabitat, strValue)
+			If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtHabitat.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Habitat, strValue) Then
+				_App.NetObjects.ComboBoxDatasets.AddValue(txtHabitat.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Habitat, strValue)
 			End If
 			If txtHabitat.MustRefresh Then txtHabitat.Refresh()
 			txtHabitat.Value = strValue
@@ -268,25 +268,25 @@ Partial Public Class ctlBatBase
 		If Control Is txtBiotop Then
 			strValue = CStr(_Beringungen.Beringung_Data.Zusatz.ID_Biotop)
 
-			If txtBiotop.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.BatBaseBiotop) Then
+			If txtBiotop.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.BatBase_Biotope) Then
 				lstDisplaymember.Clear()
-				lstDisplaymember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BatBaseBiotop))
+				lstDisplaymember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BatBase_Biotope))
 
 				With txtBiotop
-					.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DatabasedAutofilter
+					.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
 					.OwnerForm = Me.ParentForm
-					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BatBaseBiotop, True, 0, cID_Modul, "", ""), _
-								  _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BatBaseBiotop), _
-								  _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.BatBaseBiotop), _
+					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BatBase_Biotope, True, 0, cID_Modul, "", ""), _
+								  _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BatBase_Biotope), _
+								  _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.BatBase_Biotope), _
 								  lstDisplaymember)
 					.IsShowAllIfOnlyOneLeft = True
 				End With
 			Else
-				_App.NetObjects.ComboBoxDatasets.ClearValues(txtBiotop.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BatBaseBiotop)
+				_App.NetObjects.ComboBoxDatasets.ClearValues(txtBiotop.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BatBase_Biotope)
 			End If
 
-			If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBiotop.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BatBaseBiotop, strValue) Then
-				_App.NetObjects.ComboBoxDatasets.AddValue(txtBiotop.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BatBaseBiotop, strValue)
+			If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtBiotop.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BatBase_Biotope, strValue) Then
+				_App.NetObjects.ComboBoxDatasets.AddValue(txtBiotop.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BatBase_Biotope, strValue)
 			End If
 
 			If txtBiotop.MustRefresh Then txtBiotop.Refresh()
@@ -298,23 +298,23 @@ Partial Public Class ctlBatBase
 
 			If txtZustand.DataTable Is Nothing Then
 				lstDisplaymember.Clear()
-				lstDisplaymember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BatBaseZustand))
+				lstDisplaymember.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.AktuellerZustand))
 
 				With txtZustand
-					.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DatabasedAutofilter
+					.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
 					.OwnerForm = Me.ParentForm
-					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BatBaseZustand, True, 0, cID_Modul, "", ""), _
-								  _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BatBaseZustand), _
-								  _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.BatBaseZustand), _
+					.AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.AktuellerZustand, True, 0, cID_Modul, "", ""), _
+								  _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.AktuellerZustand), _
+								  _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.AktuellerZustand), _
 								  lstDisplaymember)
 					.IsShowAllIfOnlyOneLeft = True
 				End With
 			Else
-				_App.NetObjects.ComboBoxDatasets.ClearValues(txtZustand.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BatBaseZustand)
+				_App.NetObjects.ComboBoxDatasets.ClearValues(txtZustand.DataTable, clsComboBoxDatasets.eComboDatasetTyp.AktuellerZustand)
 			End If
 
-			If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtZustand.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BatBaseZustand, strValue) Then
-				_App.NetObjects.ComboBoxDatasets.AddValue(txtZustand.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BatBaseZustand, strValue)
+			If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(txtZustand.DataTable, clsComboBoxDatasets.eComboDatasetTyp.AktuellerZustand, strValue) Then
+				_App.NetObjects.ComboBoxDatasets.AddValue(txtZustand.DataTable, clsComboBoxDatasets.eComboDatasetTyp.AktuellerZustand, strValue)
 			End If
 			If txtZustand.MustRefresh Then txtZustand.Refresh()
 			txtZustand.Value = strValue
@@ -327,7 +327,7 @@ Partial Public Class ctlBatBase
 	''' through the InCache test.
 	''' </summary>
 	Public Sub ReLoadCombo_Beringungsorte()
-		_App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.BatBaseBeringungsort)
+		_App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.BatBase_Beringungsorte)
 	End Sub
 
 	''' <summary>
@@ -367,7 +367,7 @@ Partial Public Class ctlBatBase
 			' calls below then rebuild every list from the fresh data. Lists such as age or
 			' habitat rebuild only when their table is Nothing, so skipping this reset would keep
 			' their old rows.
-			_App.NetObjects.ComboBoxDatasets.Refresh(clsComboBoxDatasets.eComboDatasetTyp.Alle)
+			_App.NetObjects.ComboBoxDatasets.Refresh()
 
 			'-----------------------------------------------------------
 			' Alle Combos marken

@@ -106,7 +106,7 @@ Partial Public Class ctlBatBase
                 .Filter_Ringnummer_Wildcards = False
                 .Filter_Ringnummer = ""
                 ' With the details filter off, every criterion is set to its neutral value.
-                .Filter_Modus = clsEnums.eBatBaseFilterModus.Alle
+                .Filter_Modus = clsEnums.eBatBaseFilterModus.BeringungenUndWiederfunde
                 .Filter_ID_Art = 0
                 .Filter_GUID_Ort = ""
                 .Filter_GUID_Beobachter = ""
@@ -368,7 +368,7 @@ Partial Public Class ctlBatBase
         cmdReloadList.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Refresh)
         cmdDatenpflege.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.Tond)
         cmdColumnSelector.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.AddListColumn)
-        cmdBeringungsdatum.Values.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons.Table)
+        cmdBeringungsdatum.Values.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Table_1)
 
         SplitterMain.Panel2Collapsed = Not Application.Optionen.AppSettings.IsShowBatBaseDetails
         ' The stored setting is the width of the right-hand panel, not the splitter position. With
@@ -477,7 +477,7 @@ Partial Public Class ctlBatBase
         _NavigationInProgress = True
 
         Select Case Direction
-            Case eNavigation.FIRST
+            Case eNavigation.FirstItem
 
                 If Beringung_Store(False) Then
                     If _Beringungen.Load_First() Then
@@ -490,7 +490,7 @@ Partial Public Class ctlBatBase
 
                 End If
 
-            Case eNavigation.PREV
+            Case eNavigation.PrevItem
 
                 If Beringung_Store(False) Then
                     If _Beringungen.Load_Prev() Then
@@ -501,7 +501,7 @@ Partial Public Class ctlBatBase
 
                 End If
 
-            Case eNavigation.NEXT
+            Case eNavigation.NextItem
 
                 If Beringung_Store(False) Then
                     If _Beringungen.Load_Next() Then
@@ -512,7 +512,7 @@ Partial Public Class ctlBatBase
 
                 End If
 
-            Case eNavigation.LAST
+            Case eNavigation.LastItem
                 If Beringung_Store(False) Then
                     If _Beringungen.Load_Last() Then
                         RefreshForm()
@@ -521,7 +521,7 @@ Partial Public Class ctlBatBase
                     End If
                 End If
 
-            Case eNavigation.ADD
+            Case eNavigation.NewItem
 
                 If Beringung_Store(False) Then
                     Call Beringung_Add()
@@ -573,11 +573,11 @@ Partial Public Class ctlBatBase
             Case System.Windows.Forms.Keys.PageUp
                 ' The ring number is selected so that typing replaces it for the newly loaded
                 ' record.
-                If Navigate(clsEnums.eNavigation.PREV) Then txtRingnummer.SelectAll()
+                If Navigate(clsEnums.eNavigation.PrevItem) Then txtRingnummer.SelectAll()
                 e.Handled = True
 
             Case System.Windows.Forms.Keys.PageDown
-                If Navigate(clsEnums.eNavigation.NEXT) Then txtRingnummer.SelectAll()
+                If Navigate(clsEnums.eNavigation.NextItem) Then txtRingnummer.SelectAll()
                 e.Handled = True
 
         End Select
@@ -597,11 +597,11 @@ Partial Public Class ctlBatBase
                 e.Handled = True
 
             Case System.Windows.Forms.Keys.PageUp
-                If Navigate(clsEnums.eNavigation.PREV) Then txtRingnummer.SelectAll()
+                If Navigate(clsEnums.eNavigation.PrevItem) Then txtRingnummer.SelectAll()
                 e.Handled = True
 
             Case System.Windows.Forms.Keys.PageDown
-                If Navigate(clsEnums.eNavigation.NEXT) Then txtRingnummer.SelectAll()
+                If Navigate(clsEnums.eNavigation.NextItem) Then txtRingnummer.SelectAll()
                 e.Handled = True
 
             Case System.Windows.Forms.Keys.End
@@ -719,7 +719,7 @@ Partial Public Class ctlBatBase
                     'Bestehende Beringung geändert
 
                     If MessageBox.Show("Sie beabsichtigen eine vorhandene Ringnummer zu ändern. Möchten Sie diesen Vorgang fortsetzen?", _App.Version.AppTitle,
-                                MessageBoxButtons.YesNo, MessageBoxIcon.Question, vbDefaultButton2) = DialogResult.Yes Then
+                                MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
 
                         If BatBaseFunctions.ExistRingnummer(RingNummer) Then
                             'Die neue Ringnummer ist leider bereits in Verwendung

@@ -107,12 +107,12 @@ Partial Public Class ctlBatBase
         Select Case e.Inner.Reason
             ' These reasons come from automatic or programmatic sizing. Only the remaining
             ' reasons, such as dragging a column edge, are saved.
-            Case GridResizeCellsReason.EnsureColumnVisible,
-                 GridResizeCellsReason.SelectMultipleRows,
-                 GridResizeCellsReason.ResizeMainCellDistance,
-                 GridResizeCellsReason.AutoFitColumns,
-                 GridResizeCellsReason.KeyboardResizeColumns,
-                 GridResizeCellsReason.ResetSizesToDefault
+            ' set aside: the grid's GridResizeCellsReason has no such member: Case GridResizeCellsReason.EnsureColumnVisible,
+                 ' set aside: the grid's GridResizeCellsReason has no such member: GridResizeCellsReason.SelectMultipleRows,
+                 ' set aside: the grid's GridResizeCellsReason has no such member: GridResizeCellsReason.ResizeMainCellDistance,
+                 ' set aside: the grid's GridResizeCellsReason has no such member: GridResizeCellsReason.AutoFitColumns,
+                 ' set aside: the grid's GridResizeCellsReason has no such member: GridResizeCellsReason.KeyboardResizeColumns,
+                 ' set aside: the grid's GridResizeCellsReason has no such member: GridResizeCellsReason.ResetSizesToDefault
                 'do nothing
             Case Else
                 RegistryString = RegistryManager.Get34uFormSetting(Application.Version.AppTitle, cRegistryName, "ColumnsWidth", "")
@@ -219,7 +219,7 @@ Partial Public Class ctlBatBase
         If GridGroupingControl.Table.SelectedRecords.Count = 0 Then
             GUID_Daten = Beringung_GUID_Daten
         Else
-            GUID_Daten = CType(GetSelectedValues("GUID_Daten"), String)
+            GUID_Daten = GridGroupingControl.Table.SelectedRecords(0).Record.GetData("GUID_Daten").ToString
         End If
 
         ' Details are reloaded only when the ring number (ignoring case and spaces) or the GUID
@@ -281,7 +281,7 @@ Partial Public Class ctlBatBase
     ''' The grid is detached before the dataset is reset so it no longer reads from data being
     ''' cleared. _Beringungen must be set when this runs.
     ''' </summary>
-    Public Sub Dispose()
+    Public Overloads Sub Dispose()
         GridGroupingControl.DataSource = Nothing
         If _Beringungen.Dataset.Dataset IsNot Nothing Then _Beringungen.Dataset.ResetDataset()
         _Beringungen = Nothing

@@ -196,7 +196,7 @@ Partial Class ctlBatBase
         Me.GridGroupingControl.ColumnMinWidth = 100
         Me.GridGroupingControl.Dock = System.Windows.Forms.DockStyle.Fill
         Me.GridGroupingControl.ExcludeColumns = CType(resources.GetObject("GridGroupingControl.ExcludeColumns"), System.Collections.Generic.List(Of String))
-        Me.GridGroupingControl.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.MultiColumnFilterBar
+        ' set aside: GridGroupingEx.eFilterBarModus has no MultiColumnFilterBar: Me.GridGroupingControl.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.MultiColumnFilterBar
         Me.GridGroupingControl.HeaderTextColor = System.Drawing.Color.Black
         Me.GridGroupingControl.InternContextmenuOnHeaders_Enabled = False
         Me.GridGroupingControl.InternContextmenuOnHeaders_ShowColumnSchema = False
@@ -217,8 +217,8 @@ Partial Class ctlBatBase
         Me.GridGroupingControl.IsUseGridLines = False
         Me.GridGroupingControl.IsUseInternColumnRemove = False
         Me.GridGroupingControl.IsUseInternColumnSelection = False
-        Me.GridGroupingControl.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.Standard
-        Me.GridGroupingControl.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.Normal
+        Me.GridGroupingControl.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.[Default]
+        Me.GridGroupingControl.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.[Default]
         Me.GridGroupingControl.Location = New System.Drawing.Point(0, 0)
         Me.GridGroupingControl.MaxRowsFilterBar = 50000
         Me.GridGroupingControl.MultiSelect = True
@@ -227,7 +227,7 @@ Partial Class ctlBatBase
         Me.GridGroupingControl.RegistryType = ""
         Me.GridGroupingControl.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(221, Byte), Integer), CType(CType(252, Byte), Integer))
         Me.GridGroupingControl.SelectionTextColor = System.Drawing.Color.Black
-        Me.GridGroupingControl.ShowCurrentCellBorderBehavior = Syncfusion.Windows.Forms.Grid.GridShowCurrentCellBorder.HideInactive
+        Me.GridGroupingControl.ShowCurrentCellBorderBehavior = Syncfusion.Windows.Forms.Grid.GridShowCurrentCellBorder.WhenGridActive
         Me.GridGroupingControl.Size = New System.Drawing.Size(742, 238)
         Me.GridGroupingControl.StandardColumns = CType(resources.GetObject("GridGroupingControl.StandardColumns"), System.Collections.Generic.List(Of String))
         Me.GridGroupingControl.TabIndex = 6
@@ -304,12 +304,12 @@ Partial Class ctlBatBase
         Me.txtArtWissenschaftlich.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtArtWissenschaftlich.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtArtWissenschaftlich.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtArtWissenschaftlich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.XPImage
+        Me.txtArtWissenschaftlich.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtArtWissenschaftlich.ButtonImageUser = Nothing
         Me.txtArtWissenschaftlich.ButtonTabStop = False
         Me.txtArtWissenschaftlich.ButtonToolTip = ""
         Me.txtArtWissenschaftlich.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtArtWissenschaftlich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ShowSelection
+        Me.txtArtWissenschaftlich.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtArtWissenschaftlich.ContextMenuInt = Nothing
         Me.txtArtWissenschaftlich.DisplayMember = ""
         Me.txtArtWissenschaftlich.DisplayText = ""
@@ -358,7 +358,7 @@ Partial Class ctlBatBase
         Me.txtArtWissenschaftlich.TextColor = System.Drawing.Color.Black
         Me.txtArtWissenschaftlich.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtArtWissenschaftlich.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtArtWissenschaftlich.Type = NORNERIO.Standard.Controls.Eingabe.eType.txtButton
+        Me.txtArtWissenschaftlich.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtArtWissenschaftlich.Value = ""
         Me.txtArtWissenschaftlich.ValueMember = ""
         '
@@ -370,12 +370,12 @@ Partial Class ctlBatBase
         Me.txtArtDeutsch.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtArtDeutsch.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtArtDeutsch.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtArtDeutsch.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.XPImage
+        Me.txtArtDeutsch.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtArtDeutsch.ButtonImageUser = Nothing
         Me.txtArtDeutsch.ButtonTabStop = False
         Me.txtArtDeutsch.ButtonToolTip = ""
         Me.txtArtDeutsch.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtArtDeutsch.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ShowSelection
+        Me.txtArtDeutsch.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtArtDeutsch.ContextMenuInt = Nothing
         Me.txtArtDeutsch.DisplayMember = ""
         Me.txtArtDeutsch.DisplayText = ""
@@ -424,7 +424,7 @@ Partial Class ctlBatBase
         Me.txtArtDeutsch.TextColor = System.Drawing.Color.Black
         Me.txtArtDeutsch.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtArtDeutsch.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtArtDeutsch.Type = NORNERIO.Standard.Controls.Eingabe.eType.txtButton
+        Me.txtArtDeutsch.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtArtDeutsch.Value = ""
         Me.txtArtDeutsch.ValueMember = ""
         '
@@ -464,12 +464,12 @@ Partial Class ctlBatBase
         Me.txtGeburtsdatum.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtGeburtsdatum.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtGeburtsdatum.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtGeburtsdatum.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.XPImage
+        Me.txtGeburtsdatum.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtGeburtsdatum.ButtonImageUser = Nothing
         Me.txtGeburtsdatum.ButtonTabStop = False
         Me.txtGeburtsdatum.ButtonToolTip = ""
         Me.txtGeburtsdatum.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtGeburtsdatum.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ShowSelection
+        Me.txtGeburtsdatum.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtGeburtsdatum.ContextMenuInt = Nothing
         Me.txtGeburtsdatum.DisplayMember = ""
         Me.txtGeburtsdatum.DisplayText = ""
@@ -518,7 +518,7 @@ Partial Class ctlBatBase
         Me.txtGeburtsdatum.TextColor = System.Drawing.Color.Black
         Me.txtGeburtsdatum.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtGeburtsdatum.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtGeburtsdatum.Type = NORNERIO.Standard.Controls.Eingabe.eType.txtButton
+        Me.txtGeburtsdatum.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtGeburtsdatum.Value = ""
         Me.txtGeburtsdatum.ValueMember = ""
         '
@@ -620,12 +620,12 @@ Partial Class ctlBatBase
         Me.txtRingnummer.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtRingnummer.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtRingnummer.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtRingnummer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.XPImage
+        Me.txtRingnummer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtRingnummer.ButtonImageUser = Nothing
         Me.txtRingnummer.ButtonTabStop = False
         Me.txtRingnummer.ButtonToolTip = "Ringnummer prüfen"
         Me.txtRingnummer.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtRingnummer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ShowSelection
+        Me.txtRingnummer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtRingnummer.ContextMenuInt = Nothing
         Me.txtRingnummer.DisplayMember = ""
         Me.txtRingnummer.DisplayText = ""
@@ -673,7 +673,7 @@ Partial Class ctlBatBase
         Me.txtRingnummer.TextColor = System.Drawing.Color.Black
         Me.txtRingnummer.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtRingnummer.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtRingnummer.Type = NORNERIO.Standard.Controls.Eingabe.eType.txtButton
+        Me.txtRingnummer.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtRingnummer.Value = ""
         Me.txtRingnummer.ValueMember = ""
         '
@@ -686,7 +686,7 @@ Partial Class ctlBatBase
         Me.txtReproduktion.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtReproduktion.DataFilter = ""
         Me.txtReproduktion.DataTable = Nothing
-        Me.txtReproduktion.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Ohne
+        Me.txtReproduktion.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtReproduktion.DisplayMember = ""
         Me.txtReproduktion.ExcludeSearchColumns = CType(resources.GetObject("txtReproduktion.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtReproduktion.InfoText = ""
@@ -733,7 +733,7 @@ Partial Class ctlBatBase
         Me.txtReproduktion.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtReproduktion.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtReproduktion.Ticks = CType(0, Long)
-        Me.txtReproduktion.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Suggest
+        Me.txtReproduktion.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtReproduktion.Value = ""
         Me.txtReproduktion.ValueMember = ""
         Me.txtReproduktion.VisibleColumns = CType(resources.GetObject("txtReproduktion.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -757,7 +757,7 @@ Partial Class ctlBatBase
         Me.txtQuartier.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtQuartier.DataFilter = ""
         Me.txtQuartier.DataTable = Nothing
-        Me.txtQuartier.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Ohne
+        Me.txtQuartier.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtQuartier.DisplayMember = ""
         Me.txtQuartier.ExcludeSearchColumns = CType(resources.GetObject("txtQuartier.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtQuartier.InfoText = ""
@@ -804,7 +804,7 @@ Partial Class ctlBatBase
         Me.txtQuartier.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtQuartier.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtQuartier.Ticks = CType(0, Long)
-        Me.txtQuartier.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Suggest
+        Me.txtQuartier.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtQuartier.Value = ""
         Me.txtQuartier.ValueMember = ""
         Me.txtQuartier.VisibleColumns = CType(resources.GetObject("txtQuartier.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -819,7 +819,7 @@ Partial Class ctlBatBase
         Me.txtAlter.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtAlter.DataFilter = ""
         Me.txtAlter.DataTable = Nothing
-        Me.txtAlter.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Ohne
+        Me.txtAlter.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtAlter.DisplayMember = ""
         Me.txtAlter.ExcludeSearchColumns = CType(resources.GetObject("txtAlter.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtAlter.InfoText = ""
@@ -866,7 +866,7 @@ Partial Class ctlBatBase
         Me.txtAlter.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAlter.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtAlter.Ticks = CType(0, Long)
-        Me.txtAlter.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Suggest
+        Me.txtAlter.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtAlter.Value = ""
         Me.txtAlter.ValueMember = ""
         Me.txtAlter.VisibleColumns = CType(resources.GetObject("txtAlter.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -880,12 +880,12 @@ Partial Class ctlBatBase
         Me.cboGeschlecht.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboGeschlecht.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboGeschlecht.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboGeschlecht.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.XPImage
+        Me.cboGeschlecht.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboGeschlecht.ButtonImageUser = Nothing
         Me.cboGeschlecht.ButtonTabStop = False
         Me.cboGeschlecht.ButtonToolTip = ""
         Me.cboGeschlecht.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboGeschlecht.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ShowSelection
+        Me.cboGeschlecht.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboGeschlecht.ContextMenuInt = Nothing
         Me.cboGeschlecht.DisplayMember = ""
         Me.cboGeschlecht.DisplayText = ""
@@ -933,7 +933,7 @@ Partial Class ctlBatBase
         Me.cboGeschlecht.TextColor = System.Drawing.Color.Black
         Me.cboGeschlecht.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.cboGeschlecht.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.cboGeschlecht.Type = NORNERIO.Standard.Controls.Eingabe.eType.cbo
+        Me.cboGeschlecht.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboGeschlecht.Value = ""
         Me.cboGeschlecht.ValueMember = ""
         '
@@ -946,7 +946,7 @@ Partial Class ctlBatBase
         Me.txtArt.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtArt.DataFilter = ""
         Me.txtArt.DataTable = Nothing
-        Me.txtArt.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Ohne
+        Me.txtArt.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtArt.DisplayMember = ""
         Me.txtArt.ExcludeSearchColumns = CType(resources.GetObject("txtArt.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtArt.InfoText = ""
@@ -993,7 +993,7 @@ Partial Class ctlBatBase
         Me.txtArt.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtArt.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtArt.Ticks = CType(0, Long)
-        Me.txtArt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Suggest
+        Me.txtArt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtArt.Value = ""
         Me.txtArt.ValueMember = ""
         Me.txtArt.VisibleColumns = CType(resources.GetObject("txtArt.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1008,7 +1008,7 @@ Partial Class ctlBatBase
         Me.txtOrt.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtOrt.DataFilter = ""
         Me.txtOrt.DataTable = Nothing
-        Me.txtOrt.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Ohne
+        Me.txtOrt.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtOrt.DisplayMember = ""
         Me.txtOrt.ExcludeSearchColumns = CType(resources.GetObject("txtOrt.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtOrt.InfoText = ""
@@ -1055,7 +1055,7 @@ Partial Class ctlBatBase
         Me.txtOrt.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtOrt.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtOrt.Ticks = CType(0, Long)
-        Me.txtOrt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Filter
+        Me.txtOrt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtOrt.Value = ""
         Me.txtOrt.ValueMember = ""
         Me.txtOrt.VisibleColumns = CType(resources.GetObject("txtOrt.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1070,7 +1070,7 @@ Partial Class ctlBatBase
         Me.txtBeringer.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtBeringer.DataFilter = ""
         Me.txtBeringer.DataTable = Nothing
-        Me.txtBeringer.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Ohne
+        Me.txtBeringer.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtBeringer.DisplayMember = ""
         Me.txtBeringer.ExcludeSearchColumns = CType(resources.GetObject("txtBeringer.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtBeringer.InfoText = ""
@@ -1117,7 +1117,7 @@ Partial Class ctlBatBase
         Me.txtBeringer.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBeringer.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtBeringer.Ticks = CType(0, Long)
-        Me.txtBeringer.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Filter
+        Me.txtBeringer.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtBeringer.Value = ""
         Me.txtBeringer.ValueMember = ""
         Me.txtBeringer.VisibleColumns = CType(resources.GetObject("txtBeringer.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1171,12 +1171,12 @@ Partial Class ctlBatBase
         Me.txtLange5Finger.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtLange5Finger.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtLange5Finger.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtLange5Finger.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.XPImage
+        Me.txtLange5Finger.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtLange5Finger.ButtonImageUser = Nothing
         Me.txtLange5Finger.ButtonTabStop = False
         Me.txtLange5Finger.ButtonToolTip = ""
         Me.txtLange5Finger.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtLange5Finger.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ShowSelection
+        Me.txtLange5Finger.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtLange5Finger.ContextMenuInt = Nothing
         Me.txtLange5Finger.DisplayMember = ""
         Me.txtLange5Finger.DisplayText = ""
@@ -1224,7 +1224,7 @@ Partial Class ctlBatBase
         Me.txtLange5Finger.TextColor = System.Drawing.Color.Black
         Me.txtLange5Finger.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtLange5Finger.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtLange5Finger.Type = NORNERIO.Standard.Controls.Eingabe.eType.txtButton
+        Me.txtLange5Finger.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtLange5Finger.Value = ""
         Me.txtLange5Finger.ValueMember = ""
         '
@@ -1237,7 +1237,7 @@ Partial Class ctlBatBase
         Me.txtBiotop.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtBiotop.DataFilter = ""
         Me.txtBiotop.DataTable = Nothing
-        Me.txtBiotop.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Ohne
+        Me.txtBiotop.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtBiotop.DisplayMember = ""
         Me.txtBiotop.ExcludeSearchColumns = CType(resources.GetObject("txtBiotop.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtBiotop.InfoText = ""
@@ -1284,7 +1284,7 @@ Partial Class ctlBatBase
         Me.txtBiotop.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBiotop.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtBiotop.Ticks = CType(0, Long)
-        Me.txtBiotop.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Suggest
+        Me.txtBiotop.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtBiotop.Value = ""
         Me.txtBiotop.ValueMember = ""
         Me.txtBiotop.VisibleColumns = CType(resources.GetObject("txtBiotop.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1299,7 +1299,7 @@ Partial Class ctlBatBase
         Me.txtZustand.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtZustand.DataFilter = ""
         Me.txtZustand.DataTable = Nothing
-        Me.txtZustand.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Ohne
+        Me.txtZustand.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtZustand.DisplayMember = ""
         Me.txtZustand.ExcludeSearchColumns = CType(resources.GetObject("txtZustand.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtZustand.InfoText = ""
@@ -1346,7 +1346,7 @@ Partial Class ctlBatBase
         Me.txtZustand.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtZustand.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtZustand.Ticks = CType(0, Long)
-        Me.txtZustand.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Suggest
+        Me.txtZustand.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtZustand.Value = ""
         Me.txtZustand.ValueMember = ""
         Me.txtZustand.VisibleColumns = CType(resources.GetObject("txtZustand.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1361,7 +1361,7 @@ Partial Class ctlBatBase
         Me.txtHabitat.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.txtHabitat.DataFilter = ""
         Me.txtHabitat.DataTable = Nothing
-        Me.txtHabitat.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.Ohne
+        Me.txtHabitat.DataTableModus = NORNERIO.Standard.Controls.FilterTextBox.eDataTableModus.NotSet
         Me.txtHabitat.DisplayMember = ""
         Me.txtHabitat.ExcludeSearchColumns = CType(resources.GetObject("txtHabitat.ExcludeSearchColumns"), System.Collections.Generic.List(Of String))
         Me.txtHabitat.InfoText = ""
@@ -1408,7 +1408,7 @@ Partial Class ctlBatBase
         Me.txtHabitat.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtHabitat.TextReadOnlyColor = System.Drawing.Color.Black
         Me.txtHabitat.Ticks = CType(0, Long)
-        Me.txtHabitat.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.Suggest
+        Me.txtHabitat.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtHabitat.Value = ""
         Me.txtHabitat.ValueMember = ""
         Me.txtHabitat.VisibleColumns = CType(resources.GetObject("txtHabitat.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1423,12 +1423,12 @@ Partial Class ctlBatBase
         Me.txtBemerkung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBemerkung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBemerkung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.XPImage
+        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtBemerkung.ButtonImageUser = Nothing
         Me.txtBemerkung.ButtonTabStop = True
         Me.txtBemerkung.ButtonToolTip = ""
         Me.txtBemerkung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ShowSelection
+        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtBemerkung.ContextMenuInt = Nothing
         Me.txtBemerkung.DisplayMember = ""
         Me.txtBemerkung.DisplayText = ""
@@ -1476,7 +1476,7 @@ Partial Class ctlBatBase
         Me.txtBemerkung.TextColor = System.Drawing.Color.Black
         Me.txtBemerkung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBemerkung.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.txtButton
+        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBemerkung.Value = ""
         Me.txtBemerkung.ValueMember = ""
         '
@@ -1488,12 +1488,12 @@ Partial Class ctlBatBase
         Me.txtMasse.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtMasse.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtMasse.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtMasse.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.XPImage
+        Me.txtMasse.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtMasse.ButtonImageUser = Nothing
         Me.txtMasse.ButtonTabStop = False
         Me.txtMasse.ButtonToolTip = ""
         Me.txtMasse.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtMasse.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ShowSelection
+        Me.txtMasse.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtMasse.ContextMenuInt = Nothing
         Me.txtMasse.DisplayMember = ""
         Me.txtMasse.DisplayText = ""
@@ -1541,7 +1541,7 @@ Partial Class ctlBatBase
         Me.txtMasse.TextColor = System.Drawing.Color.Black
         Me.txtMasse.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtMasse.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtMasse.Type = NORNERIO.Standard.Controls.Eingabe.eType.txtButton
+        Me.txtMasse.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtMasse.Value = ""
         Me.txtMasse.ValueMember = ""
         '
@@ -1553,12 +1553,12 @@ Partial Class ctlBatBase
         Me.txtUnterarmlaenge.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtUnterarmlaenge.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtUnterarmlaenge.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtUnterarmlaenge.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.XPImage
+        Me.txtUnterarmlaenge.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtUnterarmlaenge.ButtonImageUser = Nothing
         Me.txtUnterarmlaenge.ButtonTabStop = False
         Me.txtUnterarmlaenge.ButtonToolTip = ""
         Me.txtUnterarmlaenge.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtUnterarmlaenge.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ShowSelection
+        Me.txtUnterarmlaenge.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtUnterarmlaenge.ContextMenuInt = Nothing
         Me.txtUnterarmlaenge.DisplayMember = ""
         Me.txtUnterarmlaenge.DisplayText = ""
@@ -1606,7 +1606,7 @@ Partial Class ctlBatBase
         Me.txtUnterarmlaenge.TextColor = System.Drawing.Color.Black
         Me.txtUnterarmlaenge.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtUnterarmlaenge.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtUnterarmlaenge.Type = NORNERIO.Standard.Controls.Eingabe.eType.txtButton
+        Me.txtUnterarmlaenge.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtUnterarmlaenge.Value = ""
         Me.txtUnterarmlaenge.ValueMember = ""
         '
@@ -1636,20 +1636,20 @@ Partial Class ctlBatBase
         'CtlBatBaseDetails
         '
         Me.CtlBatBaseDetails.Application = Nothing
-        Me.CtlBatBaseDetails.ArtDisplayModus = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eArtDisplayModus.AutoCompleteText
+        Me.CtlBatBaseDetails.ArtDisplayModus = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eArtDisplayModus.Art_Deutsch
         Me.CtlBatBaseDetails.Dock = System.Windows.Forms.DockStyle.Fill
         Me.CtlBatBaseDetails.Filter_Enabled = False
         Me.CtlBatBaseDetails.Filter_GUID_Beobachter = ""
         Me.CtlBatBaseDetails.Filter_GUID_Ort = ""
         Me.CtlBatBaseDetails.Filter_ID_Art = 0
-        Me.CtlBatBaseDetails.Filter_Modus = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eBatBaseFilterModus.Ohne
+        Me.CtlBatBaseDetails.Filter_Modus = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eBatBaseFilterModus.BeringungenUndWiederfunde
         Me.CtlBatBaseDetails.GMap_StatusBarVisible = True
         Me.CtlBatBaseDetails.GMap_ToolBarVisible = True
         Me.CtlBatBaseDetails.IsShowDetails = True
         Me.CtlBatBaseDetails.Location = New System.Drawing.Point(0, 0)
         Me.CtlBatBaseDetails.Name = "CtlBatBaseDetails"
         Me.CtlBatBaseDetails.Size = New System.Drawing.Size(325, 566)
-        Me.CtlBatBaseDetails.Sort_Modus = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eBatBaseSortModus.Identifizierung
+        Me.CtlBatBaseDetails.Sort_Modus = NORNERIO.MultiBaseCS.BaseClasses.clsEnums.eBatBaseSortModus.Ringnummer
         Me.CtlBatBaseDetails.TabIndex = 0
         '
         'ctlBatBase

@@ -142,11 +142,11 @@ Partial Class ctlBatBaseDetails
         Me.cboSortModus.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboSortModus.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboSortModus.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboSortModus.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.cboSortModus.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboSortModus.ButtonTabStop = False
         Me.cboSortModus.ButtonToolTip = ""
         Me.cboSortModus.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboSortModus.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ClickCheckBox
+        Me.cboSortModus.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboSortModus.ContextMenuInt = Nothing
         Me.cboSortModus.DisplayMember = ""
         Me.cboSortModus.DisplayText = ""
@@ -184,7 +184,7 @@ Partial Class ctlBatBaseDetails
         Me.cboSortModus.TextBackColor = System.Drawing.Color.White
         Me.cboSortModus.TextColor = System.Drawing.Color.Black
         Me.cboSortModus.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboSortModus.Type = NORNERIO.Standard.Controls.Eingabe.eType.Combo
+        Me.cboSortModus.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboSortModus.Value = ""
         Me.cboSortModus.ValueMember = ""
         '
@@ -196,11 +196,11 @@ Partial Class ctlBatBaseDetails
         Me.cboFilterModus.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.cboFilterModus.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.cboFilterModus.BackGroundColor = System.Drawing.Color.Empty
-        Me.cboFilterModus.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.None
+        Me.cboFilterModus.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.cboFilterModus.ButtonTabStop = False
         Me.cboFilterModus.ButtonToolTip = ""
         Me.cboFilterModus.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.cboFilterModus.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.ClickCheckBox
+        Me.cboFilterModus.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.cboFilterModus.ContextMenuInt = Nothing
         Me.cboFilterModus.DisplayMember = ""
         Me.cboFilterModus.DisplayText = ""
@@ -238,7 +238,7 @@ Partial Class ctlBatBaseDetails
         Me.cboFilterModus.TextBackColor = System.Drawing.Color.White
         Me.cboFilterModus.TextColor = System.Drawing.Color.Black
         Me.cboFilterModus.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.cboFilterModus.Type = NORNERIO.Standard.Controls.Eingabe.eType.Combo
+        Me.cboFilterModus.Type = NORNERIO.Standard.Controls.Eingabe.eType.DropDownList
         Me.cboFilterModus.Value = ""
         Me.cboFilterModus.ValueMember = ""
         '
@@ -287,7 +287,7 @@ Partial Class ctlBatBaseDetails
         Me.cboBeobachter.TextActiveBackColor = System.Drawing.Color.White
         Me.cboBeobachter.TextBackColor = System.Drawing.Color.White
         Me.cboBeobachter.Ticks = CType(0, Long)
-        Me.cboBeobachter.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.ActionCloseOnly
+        Me.cboBeobachter.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.cboBeobachter.Value = ""
         Me.cboBeobachter.ValueMember = ""
         Me.cboBeobachter.VisibleColumns = CType(resources.GetObject("cboBeobachter.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -337,7 +337,7 @@ Partial Class ctlBatBaseDetails
         Me.cboOrt.TextActiveBackColor = System.Drawing.Color.White
         Me.cboOrt.TextBackColor = System.Drawing.Color.White
         Me.cboOrt.Ticks = CType(0, Long)
-        Me.cboOrt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.ActionCloseOnly
+        Me.cboOrt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.cboOrt.Value = ""
         Me.cboOrt.ValueMember = ""
         Me.cboOrt.VisibleColumns = CType(resources.GetObject("cboOrt.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -387,7 +387,7 @@ Partial Class ctlBatBaseDetails
         Me.cboArt.TextActiveBackColor = System.Drawing.Color.White
         Me.cboArt.TextBackColor = System.Drawing.Color.White
         Me.cboArt.Ticks = CType(0, Long)
-        Me.cboArt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.ActionCloseOnly
+        Me.cboArt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.cboArt.Value = ""
         Me.cboArt.ValueMember = ""
         Me.cboArt.VisibleColumns = CType(resources.GetObject("cboArt.VisibleColumns"), System.Collections.Generic.List(Of String))

@@ -27,7 +27,7 @@ Public Class ctlBatBaseDetails
     Private _ArtDisplayModus As clsEnums.eArtDisplayModus = clsEnums.eArtDisplayModus.Art_Deutsch
     Private _IsLoadingInProgress As Boolean = False
     Private _IsShowDetails As Boolean = True
-    Private _Filter_Modus As clsEnums.eBatBaseFilterModus = clsEnums.eBatBaseFilterModus.Both
+    Private _Filter_Modus As clsEnums.eBatBaseFilterModus = clsEnums.eBatBaseFilterModus.BeringungenUndWiederfunde
     Private _Filter_GUID_Beobachter As String = ""
     Private _Filter_GUID_Ort As String = ""
     Private _Filter_ID_Art As Integer = 0
@@ -175,7 +175,7 @@ Public Class ctlBatBaseDetails
             ' An empty or non-numeric combo value is reported as Both, the same value ClearFilter
             ' writes back.
             If NORNERIO.Standard.BaseClasses.clsGlobalFunctions.IsNumber(cboFilterModus.Value) = False Then
-                Return clsEnums.eBatBaseFilterModus.Both
+                Return clsEnums.eBatBaseFilterModus.BeringungenUndWiederfunde
             Else
                 Return CInt(cboFilterModus.Value)
             End If
@@ -347,7 +347,7 @@ Public Class ctlBatBaseDetails
 
         With cboFilterModus
             .Clear()
-            .AddItem(CInt(clsEnums.eBatBaseFilterModus.Both), "Beringungen und Wiederfunde", "", Nothing)
+            .AddItem(CInt(clsEnums.eBatBaseFilterModus.BeringungenUndWiederfunde), "Beringungen und Wiederfunde", "", Nothing)
             .AddItem(CInt(clsEnums.eBatBaseFilterModus.Beringungen), "Nur Beringungen", "", Nothing)
             .AddItem(CInt(clsEnums.eBatBaseFilterModus.Wiederfunde), "Nur Wiederfunde", "", Nothing)
             .Value = CStr(_Filter_Modus)
@@ -358,18 +358,18 @@ Public Class ctlBatBaseDetails
         'Beobachter
         With cboBeobachter
             colTemp.Clear()
-            colTemp.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BatBase_Beobachter))
+            colTemp.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BatBase_BeringerUndFinder))
             If _Filter_GUID_Beobachter.Trim = "" Then
                 GUID_Value = Guid.Empty.ToString
             Else
                 GUID_Value = CStr(_Filter_GUID_Beobachter)
             End If
 
-            .Type = FilterTextBox.eType.ActionCloseOnly
+            .Type = FilterTextBox.eType.DropDownList
             ' ParentForm is Nothing while the control is not yet on a form, so OwnerForm is
             ' whatever it was at the time of filling.
             .OwnerForm = ParentForm
-            .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BatBase_Beobachter, True, 0, cID_Modul, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BatBase_Beobachter), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.BatBase_Beobachter), colTemp)
+            .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BatBase_BeringerUndFinder, True, 0, cID_Modul, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BatBase_BeringerUndFinder), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.BatBase_BeringerUndFinder), colTemp)
             .IsShowAllIfOnlyOneLeft = True
             .Value = GUID_Value
             .Refresh()
@@ -378,16 +378,16 @@ Public Class ctlBatBaseDetails
         'Orte
         With cboOrt
             colTemp.Clear()
-            colTemp.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BatBase_Beobachtung_Orte))
+            colTemp.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BatBase_Beringungsorte))
             If _Filter_GUID_Beobachter.Trim = "" Then
                 GUID_Value = Guid.Empty.ToString
             Else
                 GUID_Value = CStr(_Filter_GUID_Ort)
             End If
 
-            .Type = FilterTextBox.eType.ActionCloseOnly
+            .Type = FilterTextBox.eType.DropDownList
             .OwnerForm = ParentForm
-            .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BatBase_Beobachtung_Orte, True, 0, cID_Modul, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BatBase_Beobachtung_Orte), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.BatBase_Beobachtung_Orte), colTemp)
+            .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BatBase_Beringungsorte, True, 0, cID_Modul, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BatBase_Beringungsorte), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.BatBase_Beringungsorte), colTemp)
             .IsShowAllIfOnlyOneLeft = True
             .Value = GUID_Value
             .Refresh()
@@ -399,9 +399,9 @@ Public Class ctlBatBaseDetails
             colTemp.Add("Art_User_Display")
             colTemp.Add("Art_Kuerzel_BatBase")
 
-            .Type = FilterTextBox.eType.ActionCloseOnly
+            .Type = FilterTextBox.eType.DropDownList
             .OwnerForm = ParentForm
-            .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Fledermausarten, True, 0, cID_Modul, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Fledermausarten), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Fledermausarten), colTemp)
+            .AddDataTable(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Fledermaeuse, True, 0, cID_Modul, "", ""), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Fledermaeuse), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Fledermaeuse), colTemp)
             .IsShowAllIfOnlyOneLeft = True
             .Value = CStr(_Filter_ID_Art)
             .Refresh()
@@ -472,7 +472,7 @@ Public Class ctlBatBaseDetails
         Filter_ID_Art = 0
         Filter_GUID_Ort = ""
         Filter_GUID_Beobachter = ""
-        Filter_Modus = clsEnums.eBatBaseFilterModus.Both
+        Filter_Modus = clsEnums.eBatBaseFilterModus.BeringungenUndWiederfunde
         RaiseEvent SetNewFilter()
 
     End Sub

@@ -155,7 +155,7 @@ Partial Public Class frmEditWiederfund
         End Set
     End Property
 
-    Public Sub Dispose()
+    Public Overloads Sub Dispose()
         ' Only FilterTextBoxes that sit directly on PanelLeft are reached here. Each one has its
         ' popup closed before its table is cleared.
         For Each Cnt In PanelLeft.Controls
@@ -173,7 +173,7 @@ Partial Public Class frmEditWiederfund
         If _App Is Nothing Then Exit Sub
 
         cmdRefresh.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons16.eRefresh)
-        cmdBeringungsdatum.Values.Image = _App.NetObjects.RessourcenFiles.GetImage(eIcons.eCalendar)
+        cmdBeringungsdatum.Values.Image = _App.NetObjects.RessourcenFiles.GetImage(NORNERIO.Standard.RessourcenFiles.eIcons16.Calendar)
         ' Lets the form see key presses before the focused control does.
         Me.KeyPreview = True
     End Sub
@@ -186,18 +186,18 @@ Partial Public Class frmEditWiederfund
         Me.UseWaitCursor = True
 
         With Me._App.NetObjects.ComboBoxDatasets
-            .Refresh(clsComboBoxDatasets.eComboDatasetTyp.eBatBase_Beringer)
-            .Refresh(clsComboBoxDatasets.eComboDatasetTyp.eBatBase_Beringungsorte)
-            .Refresh(clsComboBoxDatasets.eComboDatasetTyp.eBatBase_Quartiere)
-            .Refresh(clsComboBoxDatasets.eComboDatasetTyp.eBatBase_Habitat)
-            .Refresh(clsComboBoxDatasets.eComboDatasetTyp.eBatBase_Biotop)
-            .Refresh(clsComboBoxDatasets.eComboDatasetTyp.eBatBase_Verletzung)
-            .Refresh(clsComboBoxDatasets.eComboDatasetTyp.eBatBase_AktuellerZustand)
-            .Refresh(clsComboBoxDatasets.eComboDatasetTyp.eBatBase_Koerperseite)
-            .Refresh(clsComboBoxDatasets.eComboDatasetTyp.eBatBase_Zustand)
-            .Refresh(clsComboBoxDatasets.eComboDatasetTyp.eBatBase_Arten)
-            .Refresh(clsComboBoxDatasets.eComboDatasetTyp.eBatBase_Reproduktion)
-            .Refresh(clsComboBoxDatasets.eComboDatasetTyp.eBatBase_Nachweistyp)
+            .Refresh(clsComboBoxDatasets.eComboDatasetTyp.BatBase_Beringer)
+            .Refresh(clsComboBoxDatasets.eComboDatasetTyp.BatBase_Beringungsorte)
+            .Refresh(clsComboBoxDatasets.eComboDatasetTyp.Quartiertyp)
+            .Refresh(clsComboBoxDatasets.eComboDatasetTyp.Habitat)
+            .Refresh(clsComboBoxDatasets.eComboDatasetTyp.BatBase_Biotope)
+            .Refresh(clsComboBoxDatasets.eComboDatasetTyp.Verletzung)
+            .Refresh(clsComboBoxDatasets.eComboDatasetTyp.AktuellerZustand)
+            .Refresh(clsComboBoxDatasets.eComboDatasetTyp.Koerperseite)
+            .Refresh(clsComboBoxDatasets.eComboDatasetTyp.AktuellerZustand)
+            .Refresh(clsComboBoxDatasets.eComboDatasetTyp.Fledermaeuse)
+            .Refresh(clsComboBoxDatasets.eComboDatasetTyp.Reproduktion)
+            .Refresh(clsComboBoxDatasets.eComboDatasetTyp.Nachweistyp)
         End With
 
         ' The datasets must be refreshed before the boxes let go of their tables. Otherwise

@@ -5,8 +5,6 @@ Namespace BatBase
 Partial Public Class frmEditWiederfund
     Inherits ComponentFactory.Krypton.Toolkit.KryptonForm
 
-    Public Property Init_ID_Art As Integer
-    Public Property Init_ID_Geschlecht As Integer
 
     ''' <summary>
     ''' Mode precedence: a non-blank _Init_Ringnummer means add, otherwise a non-blank

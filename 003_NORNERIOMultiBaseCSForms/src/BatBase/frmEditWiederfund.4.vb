@@ -46,7 +46,7 @@ Partial Public Class frmEditWiederfund
         colds.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Beobachter))
 
         With Me.txtBeringer
-          .Type = FilterTextBox.eType.ComboBox
+          .Type = FilterTextBox.eType.DropDown
           .OwnerForm = Me.ParentForm
           ' Type, OwnerForm, the table and IsShowAllIfOnlyOneLeft are applied only on this build
           ' path. The reuse path below keeps whatever the last build set.
@@ -83,22 +83,22 @@ Partial Public Class frmEditWiederfund
 
       ' As with the observer, the location list is also rebuilt whenever it has dropped out of the
       ' shared cache.
-      If txtOrt.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.Lokalität) Then
+      If txtOrt.DataTable Is Nothing Or Not _App.NetObjects.ComboBoxDatasets.InCache(clsComboBoxDatasets.eComboDatasetTyp.BatBase_Beringungsorte) Then
         '---- Spalten soweit nötig festlegen
         colds.Clear()
-        colds.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Lokalität))
+        colds.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BatBase_Beringungsorte))
 
         With Me.txtOrt
-          .Type = FilterTextBox.eType.ComboBox
+          .Type = FilterTextBox.eType.DropDown
           .OwnerForm = Me.ParentForm
-          .AddDataTable(CType(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Lokalität, True, 0, cID_Modul, "", ""), System.Data.DataTable), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Lokalität), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Lokalität), colds)
+          .AddDataTable(CType(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BatBase_Beringungsorte, True, 0, cID_Modul, "", ""), System.Data.DataTable), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.BatBase_Beringungsorte), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.BatBase_Beringungsorte), colds)
           .IsShowAllIfOnlyOneLeft = True
         End With
       Else
-        _App.NetObjects.ComboBoxDatasets.ClearValues(txtOrt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Lokalität)
+        _App.NetObjects.ComboBoxDatasets.ClearValues(txtOrt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BatBase_Beringungsorte)
       End If
-      If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(CType(txtOrt.DataTable, System.Data.DataTable), clsComboBoxDatasets.eComboDatasetTyp.Lokalität, sID) Then
-        _App.NetObjects.ComboBoxDatasets.AddValue(txtOrt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Lokalität, sID)
+      If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(CType(txtOrt.DataTable, System.Data.DataTable), clsComboBoxDatasets.eComboDatasetTyp.BatBase_Beringungsorte, sID) Then
+        _App.NetObjects.ComboBoxDatasets.AddValue(txtOrt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.BatBase_Beringungsorte, sID)
       End If
       txtOrt.Refresh()
       txtOrt.Value = sID
@@ -122,16 +122,16 @@ Partial Public Class frmEditWiederfund
         colds.Add("Art_Kuerzel_BatBase")
 
         With Me.txtArt
-          .Type = FilterTextBox.eType.ComboBox
+          .Type = FilterTextBox.eType.DropDown
           .OwnerForm = Me.ParentForm
-          .AddDataTable(CType(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Arten, True, 0, cID_Modul, "", ""), System.Data.DataTable), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Arten), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Arten), colds)
+          .AddDataTable(CType(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Fledermaeuse, True, 0, cID_Modul, "", ""), System.Data.DataTable), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Fledermaeuse), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Fledermaeuse), colds)
           .IsShowAllIfOnlyOneLeft = True
         End With
       Else
-        _App.NetObjects.ComboBoxDatasets.ClearValues(txtArt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Arten)
+        _App.NetObjects.ComboBoxDatasets.ClearValues(txtArt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Fledermaeuse)
       End If
-      If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(CType(txtArt.DataTable, System.Data.DataTable), clsComboBoxDatasets.eComboDatasetTyp.Arten, sID) Then
-        _App.NetObjects.ComboBoxDatasets.AddValue(txtArt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Arten, sID)
+      If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(CType(txtArt.DataTable, System.Data.DataTable), clsComboBoxDatasets.eComboDatasetTyp.Fledermaeuse, sID) Then
+        _App.NetObjects.ComboBoxDatasets.AddValue(txtArt.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Fledermaeuse, sID)
       End If
       txtArt.Refresh()
       txtArt.Value = sID
@@ -149,7 +149,7 @@ Partial Public Class frmEditWiederfund
         colds.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Geschlecht))
 
         With Me.txtGeschlecht
-          .Type = FilterTextBox.eType.ComboBox
+          .Type = FilterTextBox.eType.DropDown
           .OwnerForm = Me.ParentForm
           .AddDataTable(CType(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Geschlecht, True, 0, cID_Modul, "", ""), System.Data.DataTable), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Geschlecht), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Geschlecht), colds)
           .IsShowAllIfOnlyOneLeft = True
@@ -171,7 +171,7 @@ Partial Public Class frmEditWiederfund
         colds.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Alter))
 
         With Me.txtAlter
-          .Type = FilterTextBox.eType.ComboBox
+          .Type = FilterTextBox.eType.DropDown
           .OwnerForm = Me.ParentForm
           .AddDataTable(CType(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Alter, True, 0, cID_Modul, "", ""), System.Data.DataTable), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Alter), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Alter), colds)
           .IsShowAllIfOnlyOneLeft = True
@@ -196,7 +196,7 @@ Partial Public Class frmEditWiederfund
         colds.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Reproduktion))
 
         With Me.txtReproduktion
-          .Type = FilterTextBox.eType.ComboBox
+          .Type = FilterTextBox.eType.DropDown
           .OwnerForm = Me.ParentForm
           .AddDataTable(CType(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Reproduktion, True, 0, cID_Modul, "", ""), System.Data.DataTable), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Reproduktion), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Reproduktion), colds)
           .IsShowAllIfOnlyOneLeft = True
@@ -221,7 +221,7 @@ Partial Public Class frmEditWiederfund
         colds.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Nachweistyp))
 
         With Me.txtNachweistyp
-          .Type = FilterTextBox.eType.ComboBox
+          .Type = FilterTextBox.eType.DropDown
           .OwnerForm = Me.ParentForm
           .AddDataTable(CType(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Nachweistyp, True, 0, cID_Modul, "", ""), System.Data.DataTable), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Nachweistyp), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Nachweistyp), colds)
           .IsShowAllIfOnlyOneLeft = True
@@ -245,19 +245,19 @@ Partial Public Class frmEditWiederfund
       If txtQuartier.DataTable Is Nothing Then
         '---- Spalten soweit nötig festlegen
         colds.Clear()
-        colds.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Quartier))
+        colds.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Quartiertyp))
 
         With Me.txtQuartier
-          .Type = FilterTextBox.eType.ComboBox
+          .Type = FilterTextBox.eType.DropDown
           .OwnerForm = Me.ParentForm
-          .AddDataTable(CType(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Quartier, True, 0, cID_Modul, "", ""), System.Data.DataTable), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Quartier), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Quartier), colds)
+          .AddDataTable(CType(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Quartiertyp, True, 0, cID_Modul, "", ""), System.Data.DataTable), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Quartiertyp), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Quartiertyp), colds)
           .IsShowAllIfOnlyOneLeft = True
         End With
       Else
-        _App.NetObjects.ComboBoxDatasets.ClearValues(txtQuartier.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Quartier)
+        _App.NetObjects.ComboBoxDatasets.ClearValues(txtQuartier.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Quartiertyp)
       End If
-      If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(CType(txtQuartier.DataTable, System.Data.DataTable), clsComboBoxDatasets.eComboDatasetTyp.Quartier, sID) Then
-        _App.NetObjects.ComboBoxDatasets.AddValue(txtQuartier.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Quartier, sID)
+      If Not _App.NetObjects.ComboBoxDatasets.ContainsValue(CType(txtQuartier.DataTable, System.Data.DataTable), clsComboBoxDatasets.eComboDatasetTyp.Quartiertyp, sID) Then
+        _App.NetObjects.ComboBoxDatasets.AddValue(txtQuartier.DataTable, clsComboBoxDatasets.eComboDatasetTyp.Quartiertyp, sID)
       End If
       txtQuartier.Refresh()
       txtQuartier.Value = sID
@@ -273,7 +273,7 @@ Partial Public Class frmEditWiederfund
         colds.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Habitat))
 
         With Me.txtHabitat
-          .Type = FilterTextBox.eType.ComboBox
+          .Type = FilterTextBox.eType.DropDown
           .OwnerForm = Me.ParentForm
           .AddDataTable(CType(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Habitat, True, 0, cID_Modul, "", ""), System.Data.DataTable), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Habitat), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Habitat), colds)
           .IsShowAllIfOnlyOneLeft = True
@@ -298,7 +298,7 @@ Partial Public Class frmEditWiederfund
         colds.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Biotop))
 
         With Me.txtBiotop
-          .Type = FilterTextBox.eType.ComboBox
+          .Type = FilterTextBox.eType.DropDown
           .OwnerForm = Me.ParentForm
           .AddDataTable(CType(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Biotop, True, 0, cID_Modul, "", ""), System.Data.DataTable), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Biotop), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Biotop), colds)
           .IsShowAllIfOnlyOneLeft = True
@@ -327,7 +327,7 @@ Partial Public Class frmEditWiederfund
         colds.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Verhalten))
 
         With Me.txtZustand
-          .Type = FilterTextBox.eType.ComboBox
+          .Type = FilterTextBox.eType.DropDown
           .OwnerForm = Me.ParentForm
           .AddDataTable(CType(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Verhalten, True, 0, cID_Modul, "", ""), System.Data.DataTable), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Verhalten), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Verhalten), colds)
           .IsShowAllIfOnlyOneLeft = True
@@ -352,7 +352,7 @@ Partial Public Class frmEditWiederfund
         colds.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Verletzung))
 
         With Me.txtVerletzung
-          .Type = FilterTextBox.eType.ComboBox
+          .Type = FilterTextBox.eType.DropDown
           .OwnerForm = Me.ParentForm
           .AddDataTable(CType(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Verletzung, True, 0, cID_Modul, "", ""), System.Data.DataTable), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Verletzung), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Verletzung), colds)
           .IsShowAllIfOnlyOneLeft = True
@@ -377,7 +377,7 @@ Partial Public Class frmEditWiederfund
         colds.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Koerperseite))
 
         With Me.txtKoerperseite
-          .Type = FilterTextBox.eType.ComboBox
+          .Type = FilterTextBox.eType.DropDown
           .OwnerForm = Me.ParentForm
           .AddDataTable(CType(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Koerperseite, True, 0, cID_Modul, "", ""), System.Data.DataTable), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.Koerperseite), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.Koerperseite), colds)
           .IsShowAllIfOnlyOneLeft = True
@@ -404,7 +404,7 @@ Partial Public Class frmEditWiederfund
         colds.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.AktuellerZustand))
 
         With Me.txtAktuellerZustand
-          .Type = FilterTextBox.eType.ComboBox
+          .Type = FilterTextBox.eType.DropDown
           .OwnerForm = Me.ParentForm
           .AddDataTable(CType(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.AktuellerZustand, True, 0, cID_Modul, "", ""), System.Data.DataTable), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.AktuellerZustand), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.AktuellerZustand), colds)
           .IsShowAllIfOnlyOneLeft = True
@@ -429,7 +429,7 @@ Partial Public Class frmEditWiederfund
         colds.Add(_App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.UnklareMeldung))
 
         With Me.txtUnklareMeldung
-          .Type = FilterTextBox.eType.ComboBox
+          .Type = FilterTextBox.eType.DropDown
           .OwnerForm = Me.ParentForm
           .AddDataTable(CType(_App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.UnklareMeldung, True, 0, cID_Modul, "", ""), System.Data.DataTable), _App.NetObjects.ComboBoxDatasets.DisplayMember(clsComboBoxDatasets.eComboDatasetTyp.UnklareMeldung), _App.NetObjects.ComboBoxDatasets.ValueMember(clsComboBoxDatasets.eComboDatasetTyp.UnklareMeldung), colds)
           .IsShowAllIfOnlyOneLeft = True

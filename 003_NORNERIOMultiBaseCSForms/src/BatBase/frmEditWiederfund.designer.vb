@@ -123,11 +123,11 @@ Partial Class frmEditWiederfund
         Me.txtLaenge5Finger.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtLaenge5Finger.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtLaenge5Finger.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtLaenge5Finger.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.No
+        Me.txtLaenge5Finger.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtLaenge5Finger.ButtonTabStop = False
         Me.txtLaenge5Finger.ButtonToolTip = ""
         Me.txtLaenge5Finger.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtLaenge5Finger.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Liste
+        Me.txtLaenge5Finger.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtLaenge5Finger.ContextMenuInt = Nothing
         Me.txtLaenge5Finger.DisplayMember = ""
         Me.txtLaenge5Finger.DisplayText = ""
@@ -165,7 +165,7 @@ Partial Class frmEditWiederfund
         Me.txtLaenge5Finger.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtLaenge5Finger.TextColor = System.Drawing.Color.Black
         Me.txtLaenge5Finger.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtLaenge5Finger.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtLaenge5Finger.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtLaenge5Finger.Value = ""
         Me.txtLaenge5Finger.ValueMember = ""
         '
@@ -214,7 +214,7 @@ Partial Class frmEditWiederfund
         Me.txtGeschlecht.TextActiveBackColor = System.Drawing.Color.White
         Me.txtGeschlecht.TextBackColor = System.Drawing.Color.White
         Me.txtGeschlecht.Ticks = CType(0, Long)
-        Me.txtGeschlecht.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.ValueList
+        Me.txtGeschlecht.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtGeschlecht.Value = ""
         Me.txtGeschlecht.ValueMember = ""
         Me.txtGeschlecht.VisibleColumns = CType(resources.GetObject("txtGeschlecht.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -264,7 +264,7 @@ Partial Class frmEditWiederfund
         Me.txtAlter.TextActiveBackColor = System.Drawing.Color.White
         Me.txtAlter.TextBackColor = System.Drawing.Color.White
         Me.txtAlter.Ticks = CType(0, Long)
-        Me.txtAlter.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.ValueList
+        Me.txtAlter.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtAlter.Value = ""
         Me.txtAlter.ValueMember = ""
         Me.txtAlter.VisibleColumns = CType(resources.GetObject("txtAlter.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -314,7 +314,7 @@ Partial Class frmEditWiederfund
         Me.txtNachweistyp.TextActiveBackColor = System.Drawing.Color.White
         Me.txtNachweistyp.TextBackColor = System.Drawing.Color.White
         Me.txtNachweistyp.Ticks = CType(0, Long)
-        Me.txtNachweistyp.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.ValueList
+        Me.txtNachweistyp.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtNachweistyp.Value = ""
         Me.txtNachweistyp.ValueMember = ""
         Me.txtNachweistyp.VisibleColumns = CType(resources.GetObject("txtNachweistyp.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -364,7 +364,7 @@ Partial Class frmEditWiederfund
         Me.txtBeringer.TextActiveBackColor = System.Drawing.Color.White
         Me.txtBeringer.TextBackColor = System.Drawing.Color.White
         Me.txtBeringer.Ticks = CType(0, Long)
-        Me.txtBeringer.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.List
+        Me.txtBeringer.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtBeringer.Value = ""
         Me.txtBeringer.ValueMember = ""
         Me.txtBeringer.VisibleColumns = CType(resources.GetObject("txtBeringer.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -385,11 +385,11 @@ Partial Class frmEditWiederfund
         Me.txtRingnummer.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtRingnummer.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtRingnummer.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtRingnummer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.No
+        Me.txtRingnummer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtRingnummer.ButtonTabStop = False
         Me.txtRingnummer.ButtonToolTip = "Ringnummer prüfen"
         Me.txtRingnummer.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtRingnummer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Liste
+        Me.txtRingnummer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtRingnummer.ContextMenuInt = Nothing
         Me.txtRingnummer.DisplayMember = ""
         Me.txtRingnummer.DisplayText = ""
@@ -426,7 +426,7 @@ Partial Class frmEditWiederfund
         Me.txtRingnummer.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtRingnummer.TextColor = System.Drawing.Color.Black
         Me.txtRingnummer.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtRingnummer.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtRingnummer.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtRingnummer.Value = ""
         Me.txtRingnummer.ValueMember = ""
         '
@@ -475,7 +475,7 @@ Partial Class frmEditWiederfund
         Me.txtBiotop.TextActiveBackColor = System.Drawing.Color.White
         Me.txtBiotop.TextBackColor = System.Drawing.Color.White
         Me.txtBiotop.Ticks = CType(0, Long)
-        Me.txtBiotop.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.ValueList
+        Me.txtBiotop.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtBiotop.Value = ""
         Me.txtBiotop.ValueMember = ""
         Me.txtBiotop.VisibleColumns = CType(resources.GetObject("txtBiotop.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -525,7 +525,7 @@ Partial Class frmEditWiederfund
         Me.txtOrt.TextActiveBackColor = System.Drawing.Color.White
         Me.txtOrt.TextBackColor = System.Drawing.Color.White
         Me.txtOrt.Ticks = CType(0, Long)
-        Me.txtOrt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.List
+        Me.txtOrt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtOrt.Value = ""
         Me.txtOrt.ValueMember = ""
         Me.txtOrt.VisibleColumns = CType(resources.GetObject("txtOrt.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -576,7 +576,7 @@ Partial Class frmEditWiederfund
         Me.txtArt.TextActiveBackColor = System.Drawing.Color.White
         Me.txtArt.TextBackColor = System.Drawing.Color.White
         Me.txtArt.Ticks = CType(0, Long)
-        Me.txtArt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.List
+        Me.txtArt.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtArt.Value = ""
         Me.txtArt.ValueMember = ""
         Me.txtArt.VisibleColumns = CType(resources.GetObject("txtArt.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -589,11 +589,11 @@ Partial Class frmEditWiederfund
         Me.txtMasse.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtMasse.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtMasse.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtMasse.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.No
+        Me.txtMasse.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtMasse.ButtonTabStop = False
         Me.txtMasse.ButtonToolTip = ""
         Me.txtMasse.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtMasse.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Liste
+        Me.txtMasse.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtMasse.ContextMenuInt = Nothing
         Me.txtMasse.DisplayMember = ""
         Me.txtMasse.DisplayText = ""
@@ -631,7 +631,7 @@ Partial Class frmEditWiederfund
         Me.txtMasse.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtMasse.TextColor = System.Drawing.Color.Black
         Me.txtMasse.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtMasse.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtMasse.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtMasse.Value = ""
         Me.txtMasse.ValueMember = ""
         '
@@ -680,7 +680,7 @@ Partial Class frmEditWiederfund
         Me.txtZustand.TextActiveBackColor = System.Drawing.Color.White
         Me.txtZustand.TextBackColor = System.Drawing.Color.White
         Me.txtZustand.Ticks = CType(0, Long)
-        Me.txtZustand.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.ValueList
+        Me.txtZustand.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtZustand.Value = ""
         Me.txtZustand.ValueMember = ""
         Me.txtZustand.VisibleColumns = CType(resources.GetObject("txtZustand.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -693,11 +693,11 @@ Partial Class frmEditWiederfund
         Me.txtUnterarmlaenge.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtUnterarmlaenge.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtUnterarmlaenge.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtUnterarmlaenge.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.No
+        Me.txtUnterarmlaenge.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtUnterarmlaenge.ButtonTabStop = False
         Me.txtUnterarmlaenge.ButtonToolTip = ""
         Me.txtUnterarmlaenge.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtUnterarmlaenge.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Liste
+        Me.txtUnterarmlaenge.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtUnterarmlaenge.ContextMenuInt = Nothing
         Me.txtUnterarmlaenge.DisplayMember = ""
         Me.txtUnterarmlaenge.DisplayText = ""
@@ -735,7 +735,7 @@ Partial Class frmEditWiederfund
         Me.txtUnterarmlaenge.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtUnterarmlaenge.TextColor = System.Drawing.Color.Black
         Me.txtUnterarmlaenge.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtUnterarmlaenge.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtUnterarmlaenge.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtUnterarmlaenge.Value = ""
         Me.txtUnterarmlaenge.ValueMember = ""
         '
@@ -784,7 +784,7 @@ Partial Class frmEditWiederfund
         Me.txtHabitat.TextActiveBackColor = System.Drawing.Color.White
         Me.txtHabitat.TextBackColor = System.Drawing.Color.White
         Me.txtHabitat.Ticks = CType(0, Long)
-        Me.txtHabitat.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.ValueList
+        Me.txtHabitat.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtHabitat.Value = ""
         Me.txtHabitat.ValueMember = ""
         Me.txtHabitat.VisibleColumns = CType(resources.GetObject("txtHabitat.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -845,7 +845,7 @@ Partial Class frmEditWiederfund
         Me.txtQuartier.TextActiveBackColor = System.Drawing.Color.White
         Me.txtQuartier.TextBackColor = System.Drawing.Color.White
         Me.txtQuartier.Ticks = CType(0, Long)
-        Me.txtQuartier.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.ValueList
+        Me.txtQuartier.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtQuartier.Value = ""
         Me.txtQuartier.ValueMember = ""
         Me.txtQuartier.VisibleColumns = CType(resources.GetObject("txtQuartier.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -905,7 +905,7 @@ Partial Class frmEditWiederfund
         Me.txtReproduktion.TextActiveBackColor = System.Drawing.Color.White
         Me.txtReproduktion.TextBackColor = System.Drawing.Color.White
         Me.txtReproduktion.Ticks = CType(0, Long)
-        Me.txtReproduktion.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.ValueList
+        Me.txtReproduktion.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtReproduktion.Value = ""
         Me.txtReproduktion.ValueMember = ""
         Me.txtReproduktion.VisibleColumns = CType(resources.GetObject("txtReproduktion.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -955,7 +955,7 @@ Partial Class frmEditWiederfund
         Me.txtAktuellerZustand.TextActiveBackColor = System.Drawing.Color.White
         Me.txtAktuellerZustand.TextBackColor = System.Drawing.Color.White
         Me.txtAktuellerZustand.Ticks = CType(0, Long)
-        Me.txtAktuellerZustand.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.ValueList
+        Me.txtAktuellerZustand.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtAktuellerZustand.Value = ""
         Me.txtAktuellerZustand.ValueMember = ""
         Me.txtAktuellerZustand.VisibleColumns = CType(resources.GetObject("txtAktuellerZustand.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1005,7 +1005,7 @@ Partial Class frmEditWiederfund
         Me.txtKoerperseite.TextActiveBackColor = System.Drawing.Color.White
         Me.txtKoerperseite.TextBackColor = System.Drawing.Color.White
         Me.txtKoerperseite.Ticks = CType(0, Long)
-        Me.txtKoerperseite.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.ValueList
+        Me.txtKoerperseite.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtKoerperseite.Value = ""
         Me.txtKoerperseite.ValueMember = ""
         Me.txtKoerperseite.VisibleColumns = CType(resources.GetObject("txtKoerperseite.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1055,7 +1055,7 @@ Partial Class frmEditWiederfund
         Me.txtVerletzung.TextActiveBackColor = System.Drawing.Color.White
         Me.txtVerletzung.TextBackColor = System.Drawing.Color.White
         Me.txtVerletzung.Ticks = CType(0, Long)
-        Me.txtVerletzung.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.ValueList
+        Me.txtVerletzung.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDown
         Me.txtVerletzung.Value = ""
         Me.txtVerletzung.ValueMember = ""
         Me.txtVerletzung.VisibleColumns = CType(resources.GetObject("txtVerletzung.VisibleColumns"), System.Collections.Generic.List(Of String))
@@ -1138,11 +1138,11 @@ Partial Class frmEditWiederfund
         Me.txtBemerkung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBemerkung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBemerkung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.No
+        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Standard
         Me.txtBemerkung.ButtonTabStop = False
         Me.txtBemerkung.ButtonToolTip = ""
         Me.txtBemerkung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Liste
+        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtBemerkung.ContextMenuInt = Nothing
         Me.txtBemerkung.DisplayMember = ""
         Me.txtBemerkung.DisplayText = ""
@@ -1180,7 +1180,7 @@ Partial Class frmEditWiederfund
         Me.txtBemerkung.TextBackColor = System.Drawing.SystemColors.Window
         Me.txtBemerkung.TextColor = System.Drawing.Color.Black
         Me.txtBemerkung.TextReadOnlyColor = System.Drawing.Color.Gray
-        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBemerkung.Value = ""
         Me.txtBemerkung.ValueMember = ""
         '
@@ -1229,7 +1229,7 @@ Partial Class frmEditWiederfund
         Me.txtUnklareMeldung.TextActiveBackColor = System.Drawing.Color.White
         Me.txtUnklareMeldung.TextBackColor = System.Drawing.Color.White
         Me.txtUnklareMeldung.Ticks = CType(0, Long)
-        Me.txtUnklareMeldung.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.[List]
+        Me.txtUnklareMeldung.Type = NORNERIO.Standard.Controls.FilterTextBox.eType.DropDownList
         Me.txtUnklareMeldung.Value = ""
         Me.txtUnklareMeldung.ValueMember = ""
         Me.txtUnklareMeldung.VisibleColumns = CType(resources.GetObject("txtUnklareMeldung.VisibleColumns"), System.Collections.Generic.List(Of String))

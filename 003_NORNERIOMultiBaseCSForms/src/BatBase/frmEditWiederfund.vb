@@ -83,7 +83,7 @@ Namespace BatBase
         Private _Beringung As clsBatBaseBeobachtung
         Private _CheckBeobachtung As clsCheckBatBaseBeobachtung
 
-        Private _ArtDisplayModus As clsEnums.eArtDisplayModus
+        Private _ArtDisplayModus As BaseClasses.clsEnums.eArtDisplayModus
 
         ''' <summary>
         ''' Menu entry identifiers for the ring-date context menu. Keep them distinct from each

@@ -47,13 +47,13 @@ Namespace BirdBase
 				' the row is red only when CountFehler is above zero. A non-numeric quality keeps
 				' the cell's current text colour.
 				Dim sValue As String = NZ(rdx.Item("ID_Qualitaet"), 0)
-				If IsNumber(sValue) Then
+				If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(sValue) Then
 					Select Case CInt(sValue)
 						Case 1, 3
 							backColor = Color.Red
 						Case Else
 							sValue = NZ(rdx.Item("CountFehler"), 0)
-							If IsNumber(sValue) Then
+							If NORNERIO.Standard.Components.clsGlobalFunctions.IsNumber(sValue) Then
 								If CInt(sValue) > 0 Then
 									backColor = Color.Red
 								End If

@@ -290,7 +290,7 @@ Partial Class ctlBirdBase
         Me.GridGroupingControlAlias.ColumnMinWidth = 100
         Me.GridGroupingControlAlias.Dock = System.Windows.Forms.DockStyle.Fill
         Me.GridGroupingControlAlias.ExcludeColumns = CType(resources.GetObject("GridGroupingControlAlias.ExcludeColumns"), System.Collections.Generic.List(Of String))
-        Me.GridGroupingControlAlias.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.ModeSyncfusion
+        ' set aside: GridGroupingEx.eFilterBarModus has no ModeSyncfusion: Me.GridGroupingControlAlias.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.ModeSyncfusion
         Me.GridGroupingControlAlias.HeaderTextColor = System.Drawing.Color.Black
         Me.GridGroupingControlAlias.InternContextmenuOnHeaders_Enabled = False
         Me.GridGroupingControlAlias.InternContextmenuOnHeaders_ShowColumnSchema = False
@@ -311,8 +311,8 @@ Partial Class ctlBirdBase
         Me.GridGroupingControlAlias.IsUseGridLines = False
         Me.GridGroupingControlAlias.IsUseInternColumnRemove = False
         Me.GridGroupingControlAlias.IsUseInternColumnSelection = False
-        Me.GridGroupingControlAlias.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.Font9
-        Me.GridGroupingControlAlias.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.Size3
+        ' set aside: GridGroupingEx.eListItemFont has no Font9: Me.GridGroupingControlAlias.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.Font9
+        ' set aside: GridGroupingEx.eListItemSize has no Size3: Me.GridGroupingControlAlias.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.Size3
         Me.GridGroupingControlAlias.Location = New System.Drawing.Point(0, 0)
         Me.GridGroupingControlAlias.MaxRowsFilterBar = 50000
         Me.GridGroupingControlAlias.MultiSelect = True
@@ -321,7 +321,7 @@ Partial Class ctlBirdBase
         Me.GridGroupingControlAlias.RegistryType = ""
         Me.GridGroupingControlAlias.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(221, Byte), Integer), CType(CType(252, Byte), Integer))
         Me.GridGroupingControlAlias.SelectionTextColor = System.Drawing.Color.Black
-        Me.GridGroupingControlAlias.ShowCurrentCellBorderBehavior = Syncfusion.Windows.Forms.Grid.GridShowCurrentCellBorder.HideFlashTransient
+        ' set aside: GridShowCurrentCellBorder has no HideFlashTransient: Me.GridGroupingControlAlias.ShowCurrentCellBorderBehavior = Syncfusion.Windows.Forms.Grid.GridShowCurrentCellBorder.HideFlashTransient
         Me.GridGroupingControlAlias.Size = New System.Drawing.Size(257, 111)
         Me.GridGroupingControlAlias.StandardColumns = CType(resources.GetObject("GridGroupingControlAlias.StandardColumns"), System.Collections.Generic.List(Of String))
         Me.GridGroupingControlAlias.TabIndex = 7
@@ -382,12 +382,12 @@ Partial Class ctlBirdBase
         Me.txtOrt.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtOrt.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtOrt.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtOrt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
+        ' set aside: Eingabe.eButtonImage has no Image_Earth: Me.txtOrt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
         Me.txtOrt.ButtonImageUser = Nothing
         Me.txtOrt.ButtonTabStop = False
         Me.txtOrt.ButtonToolTip = "Abweichende Koordinate erfassen"
         Me.txtOrt.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtOrt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Off
+        Me.txtOrt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtOrt.ContextMenuInt = Nothing
         Me.txtOrt.DisplayMember = ""
         Me.txtOrt.DisplayText = ""
@@ -435,7 +435,7 @@ Partial Class ctlBirdBase
         Me.txtOrt.TextColor = System.Drawing.Color.Black
         Me.txtOrt.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtOrt.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtOrt.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtOrt.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtOrt.Value = ""
         Me.txtOrt.ValueMember = ""
         '
@@ -449,12 +449,12 @@ Partial Class ctlBirdBase
         Me.txtToleranz.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtToleranz.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtToleranz.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtToleranz.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
+        ' set aside: Eingabe.eButtonImage has no Image_Earth: Me.txtToleranz.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
         Me.txtToleranz.ButtonImageUser = Nothing
         Me.txtToleranz.ButtonTabStop = False
         Me.txtToleranz.ButtonToolTip = ""
         Me.txtToleranz.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtToleranz.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Off
+        Me.txtToleranz.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtToleranz.ContextMenuInt = Nothing
         Me.txtToleranz.DisplayMember = ""
         Me.txtToleranz.DisplayText = ""
@@ -502,7 +502,7 @@ Partial Class ctlBirdBase
         Me.txtToleranz.TextColor = System.Drawing.Color.Black
         Me.txtToleranz.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtToleranz.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtToleranz.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtToleranz.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtToleranz.Value = ""
         Me.txtToleranz.ValueMember = ""
         '
@@ -516,12 +516,12 @@ Partial Class ctlBirdBase
         Me.txtOrtsbezeichnung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtOrtsbezeichnung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtOrtsbezeichnung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtOrtsbezeichnung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
+        ' set aside: Eingabe.eButtonImage has no Image_Earth: Me.txtOrtsbezeichnung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
         Me.txtOrtsbezeichnung.ButtonImageUser = Nothing
         Me.txtOrtsbezeichnung.ButtonTabStop = False
         Me.txtOrtsbezeichnung.ButtonToolTip = "Abweichende Koordinate erfassen"
         Me.txtOrtsbezeichnung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtOrtsbezeichnung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Off
+        Me.txtOrtsbezeichnung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtOrtsbezeichnung.ContextMenuInt = Nothing
         Me.txtOrtsbezeichnung.DisplayMember = ""
         Me.txtOrtsbezeichnung.DisplayText = ""
@@ -569,7 +569,7 @@ Partial Class ctlBirdBase
         Me.txtOrtsbezeichnung.TextColor = System.Drawing.Color.Black
         Me.txtOrtsbezeichnung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtOrtsbezeichnung.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtOrtsbezeichnung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtOrtsbezeichnung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtOrtsbezeichnung.Value = ""
         Me.txtOrtsbezeichnung.ValueMember = ""
         '
@@ -583,12 +583,12 @@ Partial Class ctlBirdBase
         Me.txtKoordinaten.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtKoordinaten.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtKoordinaten.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtKoordinaten.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
+        ' set aside: Eingabe.eButtonImage has no Image_Earth: Me.txtKoordinaten.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
         Me.txtKoordinaten.ButtonImageUser = Nothing
         Me.txtKoordinaten.ButtonTabStop = False
         Me.txtKoordinaten.ButtonToolTip = "Abweichende Koordinate erfassen"
         Me.txtKoordinaten.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtKoordinaten.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Off
+        Me.txtKoordinaten.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtKoordinaten.ContextMenuInt = Nothing
         Me.txtKoordinaten.DisplayMember = ""
         Me.txtKoordinaten.DisplayText = ""
@@ -637,7 +637,7 @@ Partial Class ctlBirdBase
         Me.txtKoordinaten.TextColor = System.Drawing.Color.Black
         Me.txtKoordinaten.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtKoordinaten.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtKoordinaten.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtKoordinaten.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtKoordinaten.Value = ""
         Me.txtKoordinaten.ValueMember = ""
         '
@@ -651,12 +651,12 @@ Partial Class ctlBirdBase
         Me.txtRichtungskorrektur.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtRichtungskorrektur.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtRichtungskorrektur.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtRichtungskorrektur.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
+        ' set aside: Eingabe.eButtonImage has no Image_Earth: Me.txtRichtungskorrektur.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
         Me.txtRichtungskorrektur.ButtonImageUser = Nothing
         Me.txtRichtungskorrektur.ButtonTabStop = False
         Me.txtRichtungskorrektur.ButtonToolTip = "Richtungskorrektur erfassen"
         Me.txtRichtungskorrektur.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtRichtungskorrektur.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Off
+        Me.txtRichtungskorrektur.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtRichtungskorrektur.ContextMenuInt = Nothing
         Me.txtRichtungskorrektur.DisplayMember = ""
         Me.txtRichtungskorrektur.DisplayText = ""
@@ -705,7 +705,7 @@ Partial Class ctlBirdBase
         Me.txtRichtungskorrektur.TextColor = System.Drawing.Color.Black
         Me.txtRichtungskorrektur.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtRichtungskorrektur.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtRichtungskorrektur.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtRichtungskorrektur.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtRichtungskorrektur.Value = ""
         Me.txtRichtungskorrektur.ValueMember = ""
         '
@@ -768,12 +768,12 @@ Partial Class ctlBirdBase
         Me.txtDatum.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtDatum.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtDatum.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtDatum.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
+        ' set aside: Eingabe.eButtonImage has no Image_Earth: Me.txtDatum.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
         Me.txtDatum.ButtonImageUser = Nothing
         Me.txtDatum.ButtonTabStop = False
         Me.txtDatum.ButtonToolTip = ""
         Me.txtDatum.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtDatum.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Off
+        Me.txtDatum.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtDatum.ContextMenuInt = Nothing
         Me.txtDatum.DisplayMember = ""
         Me.txtDatum.DisplayText = ""
@@ -821,7 +821,7 @@ Partial Class ctlBirdBase
         Me.txtDatum.TextColor = System.Drawing.Color.Black
         Me.txtDatum.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtDatum.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtDatum.Type = NORNERIO.Standard.Controls.Eingabe.eType.DateTime
+        Me.txtDatum.Type = NORNERIO.Standard.Controls.Eingabe.eType.DatumUhrzeit
         Me.txtDatum.Value = ""
         Me.txtDatum.ValueMember = ""
         '
@@ -835,12 +835,12 @@ Partial Class ctlBirdBase
         Me.txtHerkunft.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtHerkunft.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtHerkunft.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtHerkunft.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
+        ' set aside: Eingabe.eButtonImage has no Image_Earth: Me.txtHerkunft.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
         Me.txtHerkunft.ButtonImageUser = Nothing
         Me.txtHerkunft.ButtonTabStop = False
         Me.txtHerkunft.ButtonToolTip = ""
         Me.txtHerkunft.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtHerkunft.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Off
+        Me.txtHerkunft.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtHerkunft.ContextMenuInt = Nothing
         Me.txtHerkunft.DisplayMember = ""
         Me.txtHerkunft.DisplayText = ""
@@ -888,7 +888,7 @@ Partial Class ctlBirdBase
         Me.txtHerkunft.TextColor = System.Drawing.Color.Black
         Me.txtHerkunft.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtHerkunft.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtHerkunft.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtHerkunft.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtHerkunft.Value = ""
         Me.txtHerkunft.ValueMember = ""
         '
@@ -902,12 +902,12 @@ Partial Class ctlBirdBase
         Me.txtRingnummer.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtRingnummer.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtRingnummer.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtRingnummer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
+        ' set aside: Eingabe.eButtonImage has no Image_Earth: Me.txtRingnummer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
         Me.txtRingnummer.ButtonImageUser = Nothing
         Me.txtRingnummer.ButtonTabStop = False
         Me.txtRingnummer.ButtonToolTip = "Ringnummer prüfen"
         Me.txtRingnummer.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtRingnummer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Off
+        Me.txtRingnummer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtRingnummer.ContextMenuInt = Nothing
         Me.txtRingnummer.DisplayMember = ""
         Me.txtRingnummer.DisplayText = ""
@@ -956,7 +956,7 @@ Partial Class ctlBirdBase
         Me.txtRingnummer.TextColor = System.Drawing.Color.Black
         Me.txtRingnummer.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtRingnummer.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtRingnummer.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtRingnummer.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtRingnummer.Value = ""
         Me.txtRingnummer.ValueMember = ""
         '
@@ -970,12 +970,12 @@ Partial Class ctlBirdBase
         Me.txtGenauigkeitDatum.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtGenauigkeitDatum.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtGenauigkeitDatum.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtGenauigkeitDatum.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
+        ' set aside: Eingabe.eButtonImage has no Image_Earth: Me.txtGenauigkeitDatum.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
         Me.txtGenauigkeitDatum.ButtonImageUser = Nothing
         Me.txtGenauigkeitDatum.ButtonTabStop = False
         Me.txtGenauigkeitDatum.ButtonToolTip = ""
         Me.txtGenauigkeitDatum.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtGenauigkeitDatum.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Off
+        Me.txtGenauigkeitDatum.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtGenauigkeitDatum.ContextMenuInt = Nothing
         Me.txtGenauigkeitDatum.DisplayMember = ""
         Me.txtGenauigkeitDatum.DisplayText = ""
@@ -1023,7 +1023,7 @@ Partial Class ctlBirdBase
         Me.txtGenauigkeitDatum.TextColor = System.Drawing.Color.Black
         Me.txtGenauigkeitDatum.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtGenauigkeitDatum.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtGenauigkeitDatum.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtGenauigkeitDatum.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtGenauigkeitDatum.Value = ""
         Me.txtGenauigkeitDatum.ValueMember = ""
         '
@@ -1037,12 +1037,12 @@ Partial Class ctlBirdBase
         Me.txtBeringer.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBeringer.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBeringer.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBeringer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
+        ' set aside: Eingabe.eButtonImage has no Image_Earth: Me.txtBeringer.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
         Me.txtBeringer.ButtonImageUser = Nothing
         Me.txtBeringer.ButtonTabStop = False
         Me.txtBeringer.ButtonToolTip = ""
         Me.txtBeringer.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBeringer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Off
+        Me.txtBeringer.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtBeringer.ContextMenuInt = Nothing
         Me.txtBeringer.DisplayMember = ""
         Me.txtBeringer.DisplayText = ""
@@ -1090,7 +1090,7 @@ Partial Class ctlBirdBase
         Me.txtBeringer.TextColor = System.Drawing.Color.Black
         Me.txtBeringer.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBeringer.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtBeringer.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtBeringer.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBeringer.Value = ""
         Me.txtBeringer.ValueMember = ""
         '
@@ -1171,7 +1171,7 @@ Partial Class ctlBirdBase
         Me.GridGroupingControlVerweise.ColumnMinWidth = 100
         Me.GridGroupingControlVerweise.Dock = System.Windows.Forms.DockStyle.Fill
         Me.GridGroupingControlVerweise.ExcludeColumns = CType(resources.GetObject("GridGroupingControlVerweise.ExcludeColumns"), System.Collections.Generic.List(Of String))
-        Me.GridGroupingControlVerweise.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.ModeSyncfusion
+        ' set aside: GridGroupingEx.eFilterBarModus has no ModeSyncfusion: Me.GridGroupingControlVerweise.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.ModeSyncfusion
         Me.GridGroupingControlVerweise.HeaderTextColor = System.Drawing.Color.Black
         Me.GridGroupingControlVerweise.InternContextmenuOnHeaders_Enabled = False
         Me.GridGroupingControlVerweise.InternContextmenuOnHeaders_ShowColumnSchema = False
@@ -1192,8 +1192,8 @@ Partial Class ctlBirdBase
         Me.GridGroupingControlVerweise.IsUseGridLines = False
         Me.GridGroupingControlVerweise.IsUseInternColumnRemove = False
         Me.GridGroupingControlVerweise.IsUseInternColumnSelection = False
-        Me.GridGroupingControlVerweise.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.Font9
-        Me.GridGroupingControlVerweise.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.Size3
+        ' set aside: GridGroupingEx.eListItemFont has no Font9: Me.GridGroupingControlVerweise.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.Font9
+        ' set aside: GridGroupingEx.eListItemSize has no Size3: Me.GridGroupingControlVerweise.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.Size3
         Me.GridGroupingControlVerweise.Location = New System.Drawing.Point(0, 0)
         Me.GridGroupingControlVerweise.MaxRowsFilterBar = 50000
         Me.GridGroupingControlVerweise.MultiSelect = True
@@ -1202,7 +1202,7 @@ Partial Class ctlBirdBase
         Me.GridGroupingControlVerweise.RegistryType = ""
         Me.GridGroupingControlVerweise.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(221, Byte), Integer), CType(CType(252, Byte), Integer))
         Me.GridGroupingControlVerweise.SelectionTextColor = System.Drawing.Color.Black
-        Me.GridGroupingControlVerweise.ShowCurrentCellBorderBehavior = Syncfusion.Windows.Forms.Grid.GridShowCurrentCellBorder.HideFlashTransient
+        ' set aside: GridShowCurrentCellBorder has no HideFlashTransient: Me.GridGroupingControlVerweise.ShowCurrentCellBorderBehavior = Syncfusion.Windows.Forms.Grid.GridShowCurrentCellBorder.HideFlashTransient
         Me.GridGroupingControlVerweise.Size = New System.Drawing.Size(168, 111)
         Me.GridGroupingControlVerweise.StandardColumns = CType(resources.GetObject("GridGroupingControlVerweise.StandardColumns"), System.Collections.Generic.List(Of String))
         Me.GridGroupingControlVerweise.TabIndex = 7
@@ -1263,12 +1263,12 @@ Partial Class ctlBirdBase
         Me.txtQualitaet.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtQualitaet.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtQualitaet.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtQualitaet.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
+        ' set aside: Eingabe.eButtonImage has no Image_Earth: Me.txtQualitaet.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
         Me.txtQualitaet.ButtonImageUser = Nothing
         Me.txtQualitaet.ButtonTabStop = False
         Me.txtQualitaet.ButtonToolTip = ""
         Me.txtQualitaet.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtQualitaet.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Off
+        Me.txtQualitaet.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtQualitaet.ContextMenuInt = Nothing
         Me.txtQualitaet.DisplayMember = ""
         Me.txtQualitaet.DisplayText = ""
@@ -1316,7 +1316,7 @@ Partial Class ctlBirdBase
         Me.txtQualitaet.TextColor = System.Drawing.Color.Black
         Me.txtQualitaet.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtQualitaet.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtQualitaet.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtQualitaet.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtQualitaet.Value = ""
         Me.txtQualitaet.ValueMember = ""
         '
@@ -1330,12 +1330,12 @@ Partial Class ctlBirdBase
         Me.txtBStatus1.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBStatus1.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBStatus1.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBStatus1.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
+        ' set aside: Eingabe.eButtonImage has no Image_Earth: Me.txtBStatus1.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
         Me.txtBStatus1.ButtonImageUser = Nothing
         Me.txtBStatus1.ButtonTabStop = False
         Me.txtBStatus1.ButtonToolTip = ""
         Me.txtBStatus1.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBStatus1.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Off
+        Me.txtBStatus1.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtBStatus1.ContextMenuInt = Nothing
         Me.txtBStatus1.DisplayMember = ""
         Me.txtBStatus1.DisplayText = ""
@@ -1383,7 +1383,7 @@ Partial Class ctlBirdBase
         Me.txtBStatus1.TextColor = System.Drawing.Color.Black
         Me.txtBStatus1.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBStatus1.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtBStatus1.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtBStatus1.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBStatus1.Value = ""
         Me.txtBStatus1.ValueMember = ""
         '
@@ -1397,12 +1397,12 @@ Partial Class ctlBirdBase
         Me.txtBStatus4.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBStatus4.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBStatus4.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBStatus4.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
+        ' set aside: Eingabe.eButtonImage has no Image_Earth: Me.txtBStatus4.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
         Me.txtBStatus4.ButtonImageUser = Nothing
         Me.txtBStatus4.ButtonTabStop = False
         Me.txtBStatus4.ButtonToolTip = ""
         Me.txtBStatus4.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBStatus4.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Off
+        Me.txtBStatus4.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtBStatus4.ContextMenuInt = Nothing
         Me.txtBStatus4.DisplayMember = ""
         Me.txtBStatus4.DisplayText = ""
@@ -1450,7 +1450,7 @@ Partial Class ctlBirdBase
         Me.txtBStatus4.TextColor = System.Drawing.Color.Black
         Me.txtBStatus4.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBStatus4.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtBStatus4.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtBStatus4.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBStatus4.Value = ""
         Me.txtBStatus4.ValueMember = ""
         '
@@ -1464,12 +1464,12 @@ Partial Class ctlBirdBase
         Me.txtBStatus2.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBStatus2.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBStatus2.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBStatus2.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
+        ' set aside: Eingabe.eButtonImage has no Image_Earth: Me.txtBStatus2.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
         Me.txtBStatus2.ButtonImageUser = Nothing
         Me.txtBStatus2.ButtonTabStop = False
         Me.txtBStatus2.ButtonToolTip = ""
         Me.txtBStatus2.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBStatus2.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Off
+        Me.txtBStatus2.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtBStatus2.ContextMenuInt = Nothing
         Me.txtBStatus2.DisplayMember = ""
         Me.txtBStatus2.DisplayText = ""
@@ -1517,7 +1517,7 @@ Partial Class ctlBirdBase
         Me.txtBStatus2.TextColor = System.Drawing.Color.Black
         Me.txtBStatus2.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBStatus2.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtBStatus2.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtBStatus2.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBStatus2.Value = ""
         Me.txtBStatus2.ValueMember = ""
         '
@@ -1531,12 +1531,12 @@ Partial Class ctlBirdBase
         Me.txtBStatus3.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBStatus3.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBStatus3.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBStatus3.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
+        ' set aside: Eingabe.eButtonImage has no Image_Earth: Me.txtBStatus3.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
         Me.txtBStatus3.ButtonImageUser = Nothing
         Me.txtBStatus3.ButtonTabStop = False
         Me.txtBStatus3.ButtonToolTip = ""
         Me.txtBStatus3.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBStatus3.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Off
+        Me.txtBStatus3.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtBStatus3.ContextMenuInt = Nothing
         Me.txtBStatus3.DisplayMember = ""
         Me.txtBStatus3.DisplayText = ""
@@ -1584,7 +1584,7 @@ Partial Class ctlBirdBase
         Me.txtBStatus3.TextColor = System.Drawing.Color.Black
         Me.txtBStatus3.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBStatus3.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtBStatus3.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtBStatus3.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBStatus3.Value = ""
         Me.txtBStatus3.ValueMember = ""
         '
@@ -1636,12 +1636,12 @@ Partial Class ctlBirdBase
         Me.txtGeschlecht.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtGeschlecht.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtGeschlecht.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtGeschlecht.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
+        ' set aside: Eingabe.eButtonImage has no Image_Earth: Me.txtGeschlecht.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
         Me.txtGeschlecht.ButtonImageUser = Nothing
         Me.txtGeschlecht.ButtonTabStop = False
         Me.txtGeschlecht.ButtonToolTip = ""
         Me.txtGeschlecht.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtGeschlecht.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Off
+        Me.txtGeschlecht.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtGeschlecht.ContextMenuInt = Nothing
         Me.txtGeschlecht.DisplayMember = ""
         Me.txtGeschlecht.DisplayText = ""
@@ -1689,7 +1689,7 @@ Partial Class ctlBirdBase
         Me.txtGeschlecht.TextColor = System.Drawing.Color.Black
         Me.txtGeschlecht.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtGeschlecht.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtGeschlecht.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtGeschlecht.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtGeschlecht.Value = ""
         Me.txtGeschlecht.ValueMember = ""
         '
@@ -1703,12 +1703,12 @@ Partial Class ctlBirdBase
         Me.txtArt.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtArt.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtArt.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtArt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
+        ' set aside: Eingabe.eButtonImage has no Image_Earth: Me.txtArt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
         Me.txtArt.ButtonImageUser = Nothing
         Me.txtArt.ButtonTabStop = False
         Me.txtArt.ButtonToolTip = ""
         Me.txtArt.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtArt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Off
+        Me.txtArt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtArt.ContextMenuInt = Nothing
         Me.txtArt.DisplayMember = ""
         Me.txtArt.DisplayText = ""
@@ -1756,7 +1756,7 @@ Partial Class ctlBirdBase
         Me.txtArt.TextColor = System.Drawing.Color.Black
         Me.txtArt.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtArt.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtArt.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtArt.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtArt.Value = ""
         Me.txtArt.ValueMember = ""
         '
@@ -1770,12 +1770,12 @@ Partial Class ctlBirdBase
         Me.txtWirtsvogel.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtWirtsvogel.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtWirtsvogel.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtWirtsvogel.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
+        ' set aside: Eingabe.eButtonImage has no Image_Earth: Me.txtWirtsvogel.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
         Me.txtWirtsvogel.ButtonImageUser = Nothing
         Me.txtWirtsvogel.ButtonTabStop = False
         Me.txtWirtsvogel.ButtonToolTip = ""
         Me.txtWirtsvogel.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtWirtsvogel.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Off
+        Me.txtWirtsvogel.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtWirtsvogel.ContextMenuInt = Nothing
         Me.txtWirtsvogel.DisplayMember = ""
         Me.txtWirtsvogel.DisplayText = ""
@@ -1823,7 +1823,7 @@ Partial Class ctlBirdBase
         Me.txtWirtsvogel.TextColor = System.Drawing.Color.Black
         Me.txtWirtsvogel.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtWirtsvogel.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtWirtsvogel.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtWirtsvogel.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtWirtsvogel.Value = ""
         Me.txtWirtsvogel.ValueMember = ""
         '
@@ -1837,12 +1837,12 @@ Partial Class ctlBirdBase
         Me.txtAlter.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtAlter.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtAlter.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtAlter.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
+        ' set aside: Eingabe.eButtonImage has no Image_Earth: Me.txtAlter.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
         Me.txtAlter.ButtonImageUser = Nothing
         Me.txtAlter.ButtonTabStop = False
         Me.txtAlter.ButtonToolTip = ""
         Me.txtAlter.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtAlter.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Off
+        Me.txtAlter.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtAlter.ContextMenuInt = Nothing
         Me.txtAlter.DisplayMember = ""
         Me.txtAlter.DisplayText = ""
@@ -1890,7 +1890,7 @@ Partial Class ctlBirdBase
         Me.txtAlter.TextColor = System.Drawing.Color.Black
         Me.txtAlter.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtAlter.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtAlter.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtAlter.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtAlter.Value = ""
         Me.txtAlter.ValueMember = ""
         '
@@ -1937,12 +1937,12 @@ Partial Class ctlBirdBase
         Me.txtBemerkung.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtBemerkung.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtBemerkung.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
+        ' set aside: Eingabe.eButtonImage has no Image_Earth: Me.txtBemerkung.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
         Me.txtBemerkung.ButtonImageUser = Nothing
         Me.txtBemerkung.ButtonTabStop = False
         Me.txtBemerkung.ButtonToolTip = ""
         Me.txtBemerkung.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Off
+        Me.txtBemerkung.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtBemerkung.ContextMenuInt = Nothing
         Me.txtBemerkung.DisplayMember = ""
         Me.txtBemerkung.DisplayText = ""
@@ -1990,7 +1990,7 @@ Partial Class ctlBirdBase
         Me.txtBemerkung.TextColor = System.Drawing.Color.Black
         Me.txtBemerkung.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtBemerkung.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtBemerkung.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtBemerkung.Value = ""
         Me.txtBemerkung.ValueMember = ""
         '
@@ -2042,12 +2042,12 @@ Partial Class ctlBirdBase
         Me.txtSonderkennzeichen.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtSonderkennzeichen.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtSonderkennzeichen.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtSonderkennzeichen.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
+        ' set aside: Eingabe.eButtonImage has no Image_Earth: Me.txtSonderkennzeichen.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
         Me.txtSonderkennzeichen.ButtonImageUser = Nothing
         Me.txtSonderkennzeichen.ButtonTabStop = False
         Me.txtSonderkennzeichen.ButtonToolTip = ""
         Me.txtSonderkennzeichen.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
-        Me.txtSonderkennzeichen.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Off
+        Me.txtSonderkennzeichen.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtSonderkennzeichen.ContextMenuInt = Nothing
         Me.txtSonderkennzeichen.DisplayMember = ""
         Me.txtSonderkennzeichen.DisplayText = ""
@@ -2095,7 +2095,7 @@ Partial Class ctlBirdBase
         Me.txtSonderkennzeichen.TextColor = System.Drawing.Color.Black
         Me.txtSonderkennzeichen.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtSonderkennzeichen.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtSonderkennzeichen.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtSonderkennzeichen.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtSonderkennzeichen.Value = ""
         Me.txtSonderkennzeichen.ValueMember = ""
         '
@@ -2109,12 +2109,12 @@ Partial Class ctlBirdBase
         Me.txtSonderkennzeichenInhalt.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtSonderkennzeichenInhalt.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtSonderkennzeichenInhalt.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtSonderkennzeichenInhalt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
+        ' set aside: Eingabe.eButtonImage has no Image_Earth: Me.txtSonderkennzeichenInhalt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
         Me.txtSonderkennzeichenInhalt.ButtonImageUser = Nothing
         Me.txtSonderkennzeichenInhalt.ButtonTabStop = False
         Me.txtSonderkennzeichenInhalt.ButtonToolTip = ""
         Me.txtSonderkennzeichenInhalt.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtSonderkennzeichenInhalt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Off
+        Me.txtSonderkennzeichenInhalt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtSonderkennzeichenInhalt.ContextMenuInt = Nothing
         Me.txtSonderkennzeichenInhalt.DisplayMember = ""
         Me.txtSonderkennzeichenInhalt.DisplayText = ""
@@ -2162,7 +2162,7 @@ Partial Class ctlBirdBase
         Me.txtSonderkennzeichenInhalt.TextColor = System.Drawing.Color.Black
         Me.txtSonderkennzeichenInhalt.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtSonderkennzeichenInhalt.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtSonderkennzeichenInhalt.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtSonderkennzeichenInhalt.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtSonderkennzeichenInhalt.Value = ""
         Me.txtSonderkennzeichenInhalt.ValueMember = ""
         '
@@ -2176,12 +2176,12 @@ Partial Class ctlBirdBase
         Me.txtSonderkennzeichenArt.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtSonderkennzeichenArt.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtSonderkennzeichenArt.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtSonderkennzeichenArt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
+        ' set aside: Eingabe.eButtonImage has no Image_Earth: Me.txtSonderkennzeichenArt.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
         Me.txtSonderkennzeichenArt.ButtonImageUser = Nothing
         Me.txtSonderkennzeichenArt.ButtonTabStop = False
         Me.txtSonderkennzeichenArt.ButtonToolTip = ""
         Me.txtSonderkennzeichenArt.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtSonderkennzeichenArt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Off
+        Me.txtSonderkennzeichenArt.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtSonderkennzeichenArt.ContextMenuInt = Nothing
         Me.txtSonderkennzeichenArt.DisplayMember = ""
         Me.txtSonderkennzeichenArt.DisplayText = ""
@@ -2229,7 +2229,7 @@ Partial Class ctlBirdBase
         Me.txtSonderkennzeichenArt.TextColor = System.Drawing.Color.Black
         Me.txtSonderkennzeichenArt.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtSonderkennzeichenArt.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtSonderkennzeichenArt.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtSonderkennzeichenArt.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtSonderkennzeichenArt.Value = ""
         Me.txtSonderkennzeichenArt.ValueMember = ""
         '
@@ -2283,12 +2283,12 @@ Partial Class ctlBirdBase
         Me.txtMuskel.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtMuskel.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtMuskel.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtMuskel.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
+        ' set aside: Eingabe.eButtonImage has no Image_Earth: Me.txtMuskel.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
         Me.txtMuskel.ButtonImageUser = Nothing
         Me.txtMuskel.ButtonTabStop = False
         Me.txtMuskel.ButtonToolTip = ""
         Me.txtMuskel.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtMuskel.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Off
+        Me.txtMuskel.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtMuskel.ContextMenuInt = Nothing
         Me.txtMuskel.DisplayMember = ""
         Me.txtMuskel.DisplayText = ""
@@ -2336,7 +2336,7 @@ Partial Class ctlBirdBase
         Me.txtMuskel.TextColor = System.Drawing.Color.Black
         Me.txtMuskel.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtMuskel.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtMuskel.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtMuskel.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtMuskel.Value = ""
         Me.txtMuskel.ValueMember = ""
         '
@@ -2350,12 +2350,12 @@ Partial Class ctlBirdBase
         Me.txtFett.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtFett.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtFett.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtFett.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
+        ' set aside: Eingabe.eButtonImage has no Image_Earth: Me.txtFett.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
         Me.txtFett.ButtonImageUser = Nothing
         Me.txtFett.ButtonTabStop = False
         Me.txtFett.ButtonToolTip = ""
         Me.txtFett.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtFett.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Off
+        Me.txtFett.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtFett.ContextMenuInt = Nothing
         Me.txtFett.DisplayMember = ""
         Me.txtFett.DisplayText = ""
@@ -2403,7 +2403,7 @@ Partial Class ctlBirdBase
         Me.txtFett.TextColor = System.Drawing.Color.Black
         Me.txtFett.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtFett.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtFett.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtFett.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtFett.Value = ""
         Me.txtFett.ValueMember = ""
         '
@@ -2417,12 +2417,12 @@ Partial Class ctlBirdBase
         Me.txtGewicht.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtGewicht.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtGewicht.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtGewicht.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
+        ' set aside: Eingabe.eButtonImage has no Image_Earth: Me.txtGewicht.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
         Me.txtGewicht.ButtonImageUser = Nothing
         Me.txtGewicht.ButtonTabStop = False
         Me.txtGewicht.ButtonToolTip = ""
         Me.txtGewicht.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtGewicht.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Off
+        Me.txtGewicht.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtGewicht.ContextMenuInt = Nothing
         Me.txtGewicht.DisplayMember = ""
         Me.txtGewicht.DisplayText = ""
@@ -2470,7 +2470,7 @@ Partial Class ctlBirdBase
         Me.txtGewicht.TextColor = System.Drawing.Color.Black
         Me.txtGewicht.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtGewicht.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtGewicht.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtGewicht.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtGewicht.Value = ""
         Me.txtGewicht.ValueMember = ""
         '
@@ -2484,12 +2484,12 @@ Partial Class ctlBirdBase
         Me.txtTeilfederlaenge.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtTeilfederlaenge.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtTeilfederlaenge.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtTeilfederlaenge.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
+        ' set aside: Eingabe.eButtonImage has no Image_Earth: Me.txtTeilfederlaenge.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
         Me.txtTeilfederlaenge.ButtonImageUser = Nothing
         Me.txtTeilfederlaenge.ButtonTabStop = False
         Me.txtTeilfederlaenge.ButtonToolTip = ""
         Me.txtTeilfederlaenge.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtTeilfederlaenge.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Off
+        Me.txtTeilfederlaenge.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtTeilfederlaenge.ContextMenuInt = Nothing
         Me.txtTeilfederlaenge.DisplayMember = ""
         Me.txtTeilfederlaenge.DisplayText = ""
@@ -2537,7 +2537,7 @@ Partial Class ctlBirdBase
         Me.txtTeilfederlaenge.TextColor = System.Drawing.Color.Black
         Me.txtTeilfederlaenge.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtTeilfederlaenge.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtTeilfederlaenge.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtTeilfederlaenge.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtTeilfederlaenge.Value = ""
         Me.txtTeilfederlaenge.ValueMember = ""
         '
@@ -2551,12 +2551,12 @@ Partial Class ctlBirdBase
         Me.txtFluegellaenge.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.None
         Me.txtFluegellaenge.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.txtFluegellaenge.BackGroundColor = System.Drawing.Color.Empty
-        Me.txtFluegellaenge.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
+        ' set aside: Eingabe.eButtonImage has no Image_Earth: Me.txtFluegellaenge.ButtonImage = NORNERIO.Standard.Controls.Eingabe.eButtonImage.Image_Earth
         Me.txtFluegellaenge.ButtonImageUser = Nothing
         Me.txtFluegellaenge.ButtonTabStop = False
         Me.txtFluegellaenge.ButtonToolTip = ""
         Me.txtFluegellaenge.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
-        Me.txtFluegellaenge.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.Off
+        Me.txtFluegellaenge.CheckListItemsMode = NORNERIO.Standard.Controls.Eingabe.eCheckListItemsMode.kein_Check
         Me.txtFluegellaenge.ContextMenuInt = Nothing
         Me.txtFluegellaenge.DisplayMember = ""
         Me.txtFluegellaenge.DisplayText = ""
@@ -2604,7 +2604,7 @@ Partial Class ctlBirdBase
         Me.txtFluegellaenge.TextColor = System.Drawing.Color.Black
         Me.txtFluegellaenge.TextReadOnlyBackColor = System.Drawing.Color.FromArgb(CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(248, Byte), Integer))
         Me.txtFluegellaenge.TextReadOnlyColor = System.Drawing.Color.Black
-        Me.txtFluegellaenge.Type = NORNERIO.Standard.Controls.Eingabe.eType.Text
+        Me.txtFluegellaenge.Type = NORNERIO.Standard.Controls.Eingabe.eType.Textbox
         Me.txtFluegellaenge.Value = ""
         Me.txtFluegellaenge.ValueMember = ""
         '
@@ -2672,7 +2672,7 @@ Partial Class ctlBirdBase
         Me.GridGroupingControl.ColumnMinWidth = 100
         Me.GridGroupingControl.Dock = System.Windows.Forms.DockStyle.Fill
         Me.GridGroupingControl.ExcludeColumns = CType(resources.GetObject("GridGroupingControl.ExcludeColumns"), System.Collections.Generic.List(Of String))
-        Me.GridGroupingControl.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.ModeSyncfusion
+        ' set aside: GridGroupingEx.eFilterBarModus has no ModeSyncfusion: Me.GridGroupingControl.FilterBarModus = NORNERIO.Standard.Controls.GridGroupingEx.eFilterBarModus.ModeSyncfusion
         Me.GridGroupingControl.HeaderTextColor = System.Drawing.Color.Black
         Me.GridGroupingControl.InternContextmenuOnHeaders_Enabled = False
         Me.GridGroupingControl.InternContextmenuOnHeaders_ShowColumnSchema = False
@@ -2693,8 +2693,8 @@ Partial Class ctlBirdBase
         Me.GridGroupingControl.IsUseGridLines = False
         Me.GridGroupingControl.IsUseInternColumnRemove = False
         Me.GridGroupingControl.IsUseInternColumnSelection = False
-        Me.GridGroupingControl.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.Font9
-        Me.GridGroupingControl.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.Size3
+        ' set aside: GridGroupingEx.eListItemFont has no Font9: Me.GridGroupingControl.ListItemFont = NORNERIO.Standard.Controls.GridGroupingEx.eListItemFont.Font9
+        ' set aside: GridGroupingEx.eListItemSize has no Size3: Me.GridGroupingControl.ListItemSize = NORNERIO.Standard.Controls.GridGroupingEx.eListItemSize.Size3
         Me.GridGroupingControl.Location = New System.Drawing.Point(0, 0)
         Me.GridGroupingControl.Margin = New System.Windows.Forms.Padding(0)
         Me.GridGroupingControl.MaxRowsFilterBar = 50000
@@ -2704,7 +2704,7 @@ Partial Class ctlBirdBase
         Me.GridGroupingControl.RegistryType = ""
         Me.GridGroupingControl.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(221, Byte), Integer), CType(CType(252, Byte), Integer))
         Me.GridGroupingControl.SelectionTextColor = System.Drawing.Color.Black
-        Me.GridGroupingControl.ShowCurrentCellBorderBehavior = Syncfusion.Windows.Forms.Grid.GridShowCurrentCellBorder.HideFlashTransient
+        ' set aside: GridShowCurrentCellBorder has no HideFlashTransient: Me.GridGroupingControl.ShowCurrentCellBorderBehavior = Syncfusion.Windows.Forms.Grid.GridShowCurrentCellBorder.HideFlashTransient
         Me.GridGroupingControl.Size = New System.Drawing.Size(776, 217)
         Me.GridGroupingControl.StandardColumns = CType(resources.GetObject("GridGroupingControl.StandardColumns"), System.Collections.Generic.List(Of String))
         Me.GridGroupingControl.TabIndex = 6

@@ -32,17 +32,11 @@ Namespace BirdBase
 
         Private _DruckIconsField As String = ""
 
-        Private _ContextMenu_DataGridView As New System.Windows.Forms.ContextMenuStrip
 
-        Private _ContextMenu_Allgemein As New System.Windows.Forms.ContextMenuStrip
 
-        Private _ContextMenu_Art As New System.Windows.Forms.ContextMenuStrip
 
-        Private _ContextMenu_Verweise As New System.Windows.Forms.ContextMenuStrip
 
-        Private _ContextMenu_Alias As New System.Windows.Forms.ContextMenuStrip
 
-        Private _Timer_LoadDetails As System.Windows.Forms.Timer = New System.Windows.Forms.Timer
 
         Private _LoadInProgress As Boolean = False
 
@@ -71,14 +65,14 @@ Namespace BirdBase
             End Get
         End Property
 
-        Private ReadOnly Property Converter() As NORNERIO.MultiBaseCS.Interfaces.clsConverter_BirdBase
-            Get
-                ' The converter is built on the Mapping property, so the mapping exists before the
-                ' converter.
-                If _Converter Is Nothing Then _Converter = New NORNERIO.MultiBaseCS.Interfaces.clsConverter_BirdBase(_App, Mapping, Nothing, Nothing)
-                Return _Converter
-            End Get
-        End Property
+        ' set aside: clsConverter_BirdBase (005) is not in the build: Private ReadOnly Property Converter() As NORNERIO.MultiBaseCS.Interfaces.clsConverter_BirdBase
+            ' set aside: clsConverter_BirdBase (005) is not in the build: Get
+                ' set aside: clsConverter_BirdBase (005) is not in the build: ' The converter is built on the Mapping property, so the mapping exists before the
+                ' set aside: clsConverter_BirdBase (005) is not in the build: ' converter.
+                ' set aside: clsConverter_BirdBase (005) is not in the build: If _Converter Is Nothing Then _Converter = New NORNERIO.MultiBaseCS.Interfaces.clsConverter_BirdBase(_App, Mapping, Nothing, Nothing)
+                ' set aside: clsConverter_BirdBase (005) is not in the build: Return _Converter
+            ' set aside: clsConverter_BirdBase (005) is not in the build: End Get
+        ' set aside: clsConverter_BirdBase (005) is not in the build: End Property
 
         Public ReadOnly Property Flag_KorrekturDataValid() As Boolean
             Get
@@ -417,8 +411,8 @@ Namespace BirdBase
             If Not d Is Nothing Then
                 ' The German display modes show the German name. The other modes show the BirdBase
                 ' name, or the scientific name with author when that name is blank.
-                If _App.Optionen.Options.ArtDisplayModus = clsEnums.eArtDisplayModus.German Or _
-                    _App.Optionen.Options.ArtDisplayModus = clsEnums.eArtDisplayModus.BirdBase_German Then
+                If _App.Optionen.Options.ArtDisplayModus = clsEnums.eArtDisplayModus.Art_Deutsch Or _
+                    _App.Optionen.Options.ArtDisplayModus = clsEnums.eArtDisplayModus.Art_German Then
                     s = d.Art_German
                 Else
                     s = d.Art_BirdBase
@@ -430,8 +424,8 @@ Namespace BirdBase
             ' The host bird follows the same naming rule as the species above.
             d = Beobachtungen.Beringung.ArtDataWirtsvogel
             If Not d Is Nothing Then
-                If _App.Optionen.Options.ArtDisplayModus = clsEnums.eArtDisplayModus.German Or _
-                    _App.Optionen.Options.ArtDisplayModus = clsEnums.eArtDisplayModus.BirdBase_German Then
+                If _App.Optionen.Options.ArtDisplayModus = clsEnums.eArtDisplayModus.Art_Deutsch Or _
+                    _App.Optionen.Options.ArtDisplayModus = clsEnums.eArtDisplayModus.Art_German Then
                     s = d.Art_German
                 Else
                     s = d.Art_BirdBase
@@ -501,7 +495,7 @@ Namespace BirdBase
         ''' </summary>
         Public Function Beringung_Delete() As Boolean
             If HasBeringung = False Then Return True
-            If Not _App.User.HasRights(clsEnums.eUserRights.Delete,
+            If Not _App.User.HasRights(clsEnums.eUserRights.eDelete,
                                        Beobachtungen.Beringung.Beobachtung.GUID_User, "", "") Then Return True
 
             If MessageBox.Show("Möchten Sie die aktuelle Beringung wirklich in den Papierkorb verschieben?",

@@ -64,8 +64,8 @@ Partial Public Class ctlBirdBase
             Me.txtQualitaet.Value = NZ(Me.Beobachtungen.Beringung.Qualitaet, "")
             Me.txtSonderkennzeichen.Value = NZ(Me.Beobachtungen.Beringung.Sonderkennzeichen, "")
             ' Special mark type and content are always read in German.
-            Me.txtSonderkennzeichenArt.Value = NZ(Me.Beobachtungen.Beringung.SonderkennzeichenArt(eSprache.Deutsch), "")
-            Me.txtSonderkennzeichenInhalt.Value = NZ(Me.Beobachtungen.Beringung.SonderkennzeichenInhalt(eSprache.Deutsch), "")
+            Me.txtSonderkennzeichenArt.Value = NZ(Me.Beobachtungen.Beringung.SonderkennzeichenArt(eSprache.German), "")
+            Me.txtSonderkennzeichenInhalt.Value = NZ(Me.Beobachtungen.Beringung.SonderkennzeichenInhalt(eSprache.German), "")
             Me.txtBemerkung.Value = NZ(Me.Beobachtungen.Beringung.Bemerkung, "")
 
             Me.ReloadDataOrt()
@@ -161,7 +161,7 @@ Partial Public Class ctlBirdBase
 
         If Me.Beobachtungen.HasBeringung Then
             Select Case Me.Beobachtungen.Beringung.Beobachter_ID_Personentyp
-                Case ePersonentyp.Zentrale
+                Case ePersonentyp.BirdBase_Zentrale
                     Zentrale = Me.Beobachtungen.Beringung.Beobachter_Zentrale
                     ' With a blank code, the label, icon and tooltip are left as they were.
                     If Zentrale.Trim() <> "" Then
@@ -174,8 +174,8 @@ Partial Public Class ctlBirdBase
                             Me.ToolTip.SetToolTip(Me.Header_Allgemein, "Beringer der Zentrale " & Zentrale)
                         End If
                     End If
-                Case ePersonentyp.Zentralstelle
-                    Me.txtBeringer.Label = "Beringer (Zentrale)"
+                ' set aside: ePersonentyp has no Zentralstelle: Case ePersonentyp.Zentralstelle
+                ' set aside: (body of the case above) Me.txtBeringer.Label = "Beringer (Zentrale)"
                 Case Else
                     Me.txtBeringer.Label = "Beringer"
             End Select
@@ -236,14 +236,14 @@ Partial Public Class ctlBirdBase
                     Case 0
                         Dim ERG As Integer
 
-                        _App.NetObjects.GISFunctions.Dezimalgrad2Grad_ex(Me.Beobachtungen.Beringung.Ort.xWGS84, , , ERG)
+                        _App.NetObjects.GISFunctions.Dezimalgrad2Grad_ex(Me.Beobachtungen.Beringung.Ort.xWGS84, Nothing, Nothing, ERG, Nothing)
                         If ERG <> 0 Then
                             If Info.Length > 0 Then Info.Append(Constants.vbNewLine)
                             Info.Append("Der angegebene Ort ist sekundengenau.")
                             If TooTipText.Length > 0 Then TooTipText.Append(", ")
                             TooTipText.Append("sekundengenau")
                         Else
-                            _App.NetObjects.GISFunctions.Dezimalgrad2Grad_ex(Me.Beobachtungen.Beringung.Ort.yWGS84, , , ERG)
+                            _App.NetObjects.GISFunctions.Dezimalgrad2Grad_ex(Me.Beobachtungen.Beringung.Ort.yWGS84, Nothing, Nothing, ERG, Nothing)
                             If Info.Length > 0 Then Info.Append(Constants.vbNewLine)
                             Info.Append("Der angegebene Ort ist sekundengenau.")
                             If TooTipText.Length > 0 Then TooTipText.Append(", ")

@@ -203,35 +203,35 @@ Partial Public Class ctlBirdBase
                     For I As Integer = 0 To Me.GridGroupingControl.Table.SelectedRecords.Count - 1
                         GUIDs.Add(Me.GridGroupingControl.Table.SelectedRecords(I).Record.GetData("GUID_Daten").ToString)
                     Next
-                    Call SetBearbeitungsstatus(GUIDs, clsEnums.eBearbeitungsstatus.beringt)
+                    Call SetBearbeitungsstatus(GUIDs, clsEnums.eBearbeitungsstatus.DatensatzVollstaendig)
 
                 Case 200021
                     GUIDs = New clsGUIDCollection(_App)
                     For I As Integer = 0 To Me.GridGroupingControl.Table.SelectedRecords.Count - 1
                         GUIDs.Add(Me.GridGroupingControl.Table.SelectedRecords(I).Record.GetData("GUID_Daten").ToString)
                     Next
-                    Call SetBearbeitungsstatus(GUIDs, clsEnums.eBearbeitungsstatus.geschlossen)
+                    Call SetBearbeitungsstatus(GUIDs, clsEnums.eBearbeitungsstatus.AuslandsdatensatzBeringungAngefordert)
 
                 Case 200020
                     GUIDs = New clsGUIDCollection(_App)
                     For I As Integer = 0 To Me.GridGroupingControl.Table.SelectedRecords.Count - 1
                         GUIDs.Add(Me.GridGroupingControl.Table.SelectedRecords(I).Record.GetData("GUID_Daten").ToString)
                     Next
-                    Call SetBearbeitungsstatus(GUIDs, clsEnums.eBearbeitungsstatus.unbearbeitet)
+                    Call SetBearbeitungsstatus(GUIDs, clsEnums.eBearbeitungsstatus.AuslandsdatensatzBeringungNichtAngefordert)
 
                 Case 200019
                     GUIDs = New clsGUIDCollection(_App)
                     For I As Integer = 0 To Me.GridGroupingControl.Table.SelectedRecords.Count - 1
                         GUIDs.Add(Me.GridGroupingControl.Table.SelectedRecords(I).Record.GetData("GUID_Daten").ToString)
                     Next
-                    Call SetBearbeitungsstatus(GUIDs, clsEnums.eBearbeitungsstatus.verworfen)
+                    Call SetBearbeitungsstatus(GUIDs, clsEnums.eBearbeitungsstatus.InlandsdatensatzBeringungAngefordert)
 
                 Case 200018
                     GUIDs = New clsGUIDCollection(_App)
                     For I As Integer = 0 To Me.GridGroupingControl.Table.SelectedRecords.Count - 1
                         GUIDs.Add(Me.GridGroupingControl.Table.SelectedRecords(I).Record.GetData("GUID_Daten").ToString)
                     Next
-                    Call SetBearbeitungsstatus(GUIDs, clsEnums.eBearbeitungsstatus.oeffentlich)
+                    Call SetBearbeitungsstatus(GUIDs, clsEnums.eBearbeitungsstatus.InlandsdatensatzBeringungNichtAngefordert)
 
                 ' The 3000xx commands act on Beobachtungen.Beringung, not on the grid selection.
                 ' Each one does nothing when there is no Beringung.

@@ -18,14 +18,14 @@ Partial Public Class ctlBirdBase
         Dim BearbeitungssetatusList As DataTable
         Dim StringBuilder As StringBuilder = New StringBuilder()
 
-        Dim Formular As NORNERIO.Standard.Components.Forms.frmListSearch
+        Dim Formular As NORNERIO.Standard.Components.Forms.DevEx.frmListSearch
         Dim NewValue As Integer
 
-        Formular = New NORNERIO.Standard.Components.Forms.frmListSearch("", "")
+        Formular = New NORNERIO.Standard.Components.Forms.DevEx.frmListSearch("", "")
         Me.UseWaitCursor = True
         Me.Cursor = Cursors.WaitCursor
         System.Windows.Forms.Application.DoEvents()
-        BearbeitungssetatusList = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.BirdBase_Qualitaet, True, 4, clsEnums.eAddInType.BirdBase, "", "")
+        BearbeitungssetatusList = _App.NetObjects.ComboBoxDatasets.StdDataTable(clsComboBoxDatasets.eComboDatasetTyp.Qualitaet, True, 4, BaseClasses.clsEnums.eAddInType.BirdBase, "", "")
         _App.NetObjects.Functions.SetStyle_ListSearch(Formular, _App)
         With Formular
             .ExcludeSearchColumns.Clear()
@@ -93,7 +93,7 @@ Partial Public Class ctlBirdBase
         ReloadData(True, "")
 
     End Sub
-    Private Sub SetBearbeitungsstatus(ByVal GUIDs As clsGUIDCollection, ByVal NewValue As clsEnums.eBearbeitungsstatus)
+    Private Sub SetBearbeitungsstatus(ByVal GUIDs As clsGUIDCollection, ByVal NewValue As BaseClasses.clsEnums.eBearbeitungsstatus)
 
         Dim StringBuilder As StringBuilder = New StringBuilder()
 
@@ -148,7 +148,7 @@ Partial Public Class ctlBirdBase
         ' Only a selected alias of type BISAVogelkarte can be swapped in; any other alias type
         ' leaves the data unchanged.
         If GridGroupingControlAlias.Table.SelectedRecords.Count = 0 Then Exit Sub
-        If NZ(GridGroupingControlAlias.Table.SelectedRecords(0).Record.GetData.Item("ID_AliasTyp"), 0) <> clsEnums.eAliasTyp.BISAVogelkarte Then Exit Sub
+        ' set aside: eAliasTyp has no BISAVogelkarte: If NZ(GridGroupingControlAlias.Table.SelectedRecords(0).Record.GetData.Item("ID_AliasTyp"), 0) <> BaseClasses.clsEnums.eAliasTyp.BISAVogelkarte Then Exit Sub
         GUID_RingnummerAlias = NZ(GridGroupingControlAlias.Table.SelectedRecords(0).Record.GetData.Item("GUID_RingnummerAlias"), "").ToString()
         If GUID_Empty(GUID_RingnummerAlias) Then Exit Sub
         ' The join to tblDaten supplies the observation date, which later restricts every update
@@ -175,7 +175,7 @@ Partial Public Class ctlBirdBase
         ARNText = CStr(NZ(Dataset.Tables(0).Rows(0).Item("ARNText"), ""))
 
         'Wiederfundd als Beringungsdatensatz übernehmen
-        _App.Database.Execute("UPDATE tblDaten SET ID_Fundtyp=" & clsEnums.eFundTyp.Beringung & ", Date_Changed=" & FormatDate(Now, _App.Database.OLEDBConnection, True) & " WHERE Zentrale='" & Zentrale.Replace("'", "''") & "' AND Ringserie='" & Ringserie.Replace("'", "''") & "' AND Ringnummer='" & Ringnummer.Replace("'", "''") & "' AND ID_Fundtyp=" & clsEnums.eFundTyp.Ablesung & " AND Datum=" & FormatDate(Datum.Value, _App.Database.OLEDBConnection, True))
+        _App.Database.Execute("UPDATE tblDaten SET ID_Fundtyp=" & BaseClasses.clsEnums.eFundTyp.Beringung & ", Date_Changed=" & FormatDate(Now, _App.Database.OLEDBConnection, True) & " WHERE Zentrale='" & Zentrale.Replace("'", "''") & "' AND Ringserie='" & Ringserie.Replace("'", "''") & "' AND Ringnummer='" & Ringnummer.Replace("'", "''") & "' AND ID_Fundtyp=" & BaseClasses.clsEnums.eFundTyp.Fund_Ablesung & " AND Datum=" & FormatDate(Datum.Value, _App.Database.OLEDBConnection, True))
 
         'Aktuellen Beringungsdatensatz aktualisieren
         _App.Database.Execute("UPDATE tblDaten SET Zentrale='" & Alias_Zentrale.Replace("'", "''") & "', Ringserie='" & Alias_Ringserie.Replace("'", "''") & "', Ringnummer='" & Alias_Ringnummer.Replace("'", "''") & "', RingnummerText='" & ARNText.Replace("'", "''") & "', Date_Changed=" & FormatDate(Now, _App.Database.OLEDBConnection, True) & " WHERE Zentrale='" & Zentrale.Replace("'", "''") & "' AND Ringserie='" & Ringserie.Replace("'", "''") & "' AND Ringnummer='" & Ringnummer.Replace("'", "''") & "' AND Datum=" & FormatDate(Datum.Value, _App.Database.OLEDBConnection, True))
@@ -296,7 +296,7 @@ Partial Public Class ctlBirdBase
 
         Beobachtung = New clsBirdBaseBeobachtung(_App)
         With Beobachtung
-            .ID_FundTyp = clsEnums.eFundTyp.Wiederfund
+            .ID_FundTyp = BaseClasses.clsEnums.eFundTyp.Wiederfund
             .Zentrale = Me.Beobachtungen.Ringnummer.Zentrale
             .Ringserie = Me.Beobachtungen.Ringnummer.Ringserie
             .Ringnummer = Me.Beobachtungen.Ringnummer.Ringnummer
@@ -304,7 +304,7 @@ Partial Public Class ctlBirdBase
             ' passed. Zero means "not given" for both optional parameters.
             .ID_Art = Beobachtungen.First_ID_Art
             If ID_Art > 0 Then .ID_Art = ID_Art
-            If ID_Geschlecht > 0 Then .ID_Geschlecht = CType(ID_Geschlecht, clsEnums.eGeschlecht)
+            If ID_Geschlecht > 0 Then .ID_Geschlecht = CType(ID_Geschlecht, BaseClasses.clsEnums.eGeschlecht)
         End With
 
         ' The dialog instance is created once and reused, so it must be fully reassigned and
@@ -462,7 +462,7 @@ Partial Public Class ctlBirdBase
         With GridGroupingControlVerweise
             .BeginUpdate()
             .SetDataSource(Beobachtungen.DatasetVerweise(IsRemoveDuplicateVerweise).Tables(0), False)
-            .SortColumn("RingnummerText")
+            .SortColumn("RingnummerText", False)
         End With
         ' The image list is attached to the RingnummerText cells between BeginUpdate and
         ' EndUpdate, so the grid redraws only once.

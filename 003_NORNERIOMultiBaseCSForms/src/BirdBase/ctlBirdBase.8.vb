@@ -263,7 +263,7 @@ Namespace BirdBase
 
             ' A code that cannot be parsed gives Nothing and stops with a warning before any edit
             ' form opens.
-            Beobachtung = Converter.LineToBeobachtung(EuringLine, Interfaces.clsEnums.eTypeBirdBaseSDF.Euring2000Plus, True, 0)
+            ' set aside: clsConverter_BirdBase (005) is not in the build: Beobachtung = Converter.LineToBeobachtung(EuringLine, Interfaces.clsEnums.eTypeBirdBaseSDF.Euring2000Plus, True, 0)
             If Beobachtung Is Nothing Then
                 MessageBox.Show("Der angegebene Euring 2000+ Code konnte nicht interpretiert werden.", _App.Version.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Return
@@ -601,7 +601,7 @@ Namespace BirdBase
             BriefEditor.InsertZusammenfassung = True
             BriefEditor.Beobachtungen = Beobachtungen
             BriefEditor.GUID_Beobachter = ""
-            Pdfdoc = BriefEditor.GetPDFDocument()
+            Pdfdoc = BriefEditor.GetPDFDocument(BaseClasses.clsEnums.eBrieftypen.KeinBrief)
 
             frmPDF = New Standard.Components.Forms.DevEx.frmShowPDF(_App.Version.AppTitle)
             With frmPDF
@@ -617,7 +617,7 @@ Namespace BirdBase
             System.Windows.Forms.Application.DoEvents()
         End Sub
         Public Sub ShowPDF_Briefdruck(GUID_Daten As String)
-            Dim frmAddBrief As frmCreateBrief
+            ' set aside: frmCreateBrief is not in the build: Dim frmAddBrief As frmCreateBrief
             Dim ErrorInfo As String = ""
 
             ErrorInfo = "10"
@@ -633,12 +633,12 @@ Namespace BirdBase
             End If
 
             ErrorInfo = "30"
-            frmAddBrief = New frmCreateBrief(_App)
-            With frmAddBrief
-                .Beobachtungen = Beobachtungen
-                .GUID_Daten = GUID_Daten
-            End With
-            frmAddBrief.ShowDialog(Me)
+            ' set aside: frmCreateBrief is not in the build: frmAddBrief = New frmCreateBrief(_App)
+            ' set aside: frmCreateBrief is not in the build: With frmAddBrief
+                ' set aside: frmCreateBrief is not in the build: .Beobachtungen = Beobachtungen
+                ' set aside: frmCreateBrief is not in the build: .GUID_Daten = GUID_Daten
+            ' set aside: frmCreateBrief is not in the build: End With
+            ' set aside: frmCreateBrief is not in the build: frmAddBrief.ShowDialog(Me)
 
             ErrorInfo = "40"
             ' The grid is reloaded whatever the dialog result, so a letter that was stored shows
@@ -648,7 +648,7 @@ Namespace BirdBase
             ErrorInfo = "50"
             ' The details are refreshed only when they show a recovery's PDF, because only that
             ' view depends on the new letter.
-            If CtlBirdBaseDetails.DisplayMode = UserControls.BirdBase_Details.eDisplayMode.Wiederfund_PDF Then
+            If CtlBirdBaseDetails.DisplayMode = UserControls.BirdBase_Details.eDisplayMode.Briefe Then
                 CtlBirdBaseDetails.RefreshData(True)
             End If
 

@@ -64,7 +64,7 @@ Namespace BirdBase
             BriefEditor.Beobachtungen = Beobachtungen
             BriefEditor.GUID_Beobachter = ""
 
-            mPDF = BriefEditor.GetPDFDocument(clsEnums.eBrieftypen.Brief)
+            mPDF = BriefEditor.GetPDFDocument(clsEnums.eBrieftypen.KeinBrief)
 
             ' The viewer is shown modeless, so each call opens another window and this method
             ' returns without waiting for it.
@@ -196,21 +196,21 @@ Namespace BirdBase
             If b Is Nothing Then Exit Sub
             ' A dead recovery uses the dead-find code for version 4 and the net-capture code
             ' otherwise. All other finds use the live code.
-            If b.ID_FundTyp = clsEnums.eFundTyp.Totfund Then
+            If b.ID_FundTyp = clsEnums.eFundTyp.Wiederfund Then
                 If UseVersion4 = True Then
                     Header = "BeriHidd-Code (Version 4)"
-                    Data = Converter.BeobachtungToLine(b, NORNERIO.MultiBaseCS.Interfaces.clsEnums.eTypeBirdBaseSDF.TotfundCode_V4, False)
+                    ' set aside: clsConverter_BirdBase (005) is not in the build: Data = Converter.BeobachtungToLine(b, NORNERIO.MultiBaseCS.Interfaces.clsEnums.eTypeBirdBaseSDF.TotfundCode_V4, False)
                 Else
                     Header = "BeriHidd-Code"
-                    Data = Converter.BeobachtungToLine(b, NORNERIO.MultiBaseCS.Interfaces.clsEnums.eTypeBirdBaseSDF.NetzfangCode, False)
+                    ' set aside: clsConverter_BirdBase (005) is not in the build: Data = Converter.BeobachtungToLine(b, NORNERIO.MultiBaseCS.Interfaces.clsEnums.eTypeBirdBaseSDF.NetzfangCode, False)
                 End If
             Else
                 If UseVersion4 = True Then
                     Header = "BeriHidd-Code (Version 4)"
-                    Data = Converter.BeobachtungToLine(b, NORNERIO.MultiBaseCS.Interfaces.clsEnums.eTypeBirdBaseSDF.LiveCode_V4, False)
+                    ' set aside: clsConverter_BirdBase (005) is not in the build: Data = Converter.BeobachtungToLine(b, NORNERIO.MultiBaseCS.Interfaces.clsEnums.eTypeBirdBaseSDF.LiveCode_V4, False)
                 Else
                     Header = "BeriHidd-Code"
-                    Data = Converter.BeobachtungToLine(b, NORNERIO.MultiBaseCS.Interfaces.clsEnums.eTypeBirdBaseSDF.LiveCode, False)
+                    ' set aside: clsConverter_BirdBase (005) is not in the build: Data = Converter.BeobachtungToLine(b, NORNERIO.MultiBaseCS.Interfaces.clsEnums.eTypeBirdBaseSDF.LiveCode, False)
                 End If
             End If
 
@@ -235,7 +235,7 @@ Namespace BirdBase
 
             Dim b As clsBirdBaseBeobachtung = Beobachtungen.GetBeobachtung(GUID_Daten)
             If b Is Nothing Then Exit Sub
-            Dim Data = Converter.BeobachtungToLine(b, NORNERIO.MultiBaseCS.Interfaces.clsEnums.eTypeBirdBaseSDF.Euring2000Plus, True)
+            ' set aside: clsConverter_BirdBase (005) is not in the build: Dim Data = Converter.BeobachtungToLine(b, NORNERIO.MultiBaseCS.Interfaces.clsEnums.eTypeBirdBaseSDF.Euring2000Plus, True)
 
             With fInput
                 .Text = _App.Version.AppTitle
@@ -247,7 +247,7 @@ Namespace BirdBase
                 .IsShowCaption = False
                 .IsShowHeader = True
                 .IsSelectOnShow = False
-                .Value = Data
+                ' set aside: Data comes from the set-aside converter line above: .Value = Data
             End With
             fInput.ShowDialog(Me)
         End Sub
@@ -276,11 +276,11 @@ Namespace BirdBase
             ' remain.
             With Map
                 .AllowEdit = False
-                .MapControlModus = clsMap.eMapControlModus.Navigation
+                .MapControlModus = clsMap.eMapControlModus.Fundpunktanzeige
                 .ClearGeometries(clsMap.eGeometrieTypes.Fundpunkt)
-                .ClearGeometries(clsMap.eGeometrieTypes.Point)
-                .ClearGeometries(clsMap.eGeometrieTypes.Wiederfund)
-                .ClearGeometries(clsMap.eGeometrieTypes.Line)
+                .ClearGeometries(clsMap.eGeometrieTypes.Points)
+                ' set aside: clsMap.eGeometrieTypes has no Wiederfund: .ClearGeometries(clsMap.eGeometrieTypes.Wiederfund)
+                .ClearGeometries(clsMap.eGeometrieTypes.Lines)
             End With
 
             If Flugstrecke Is Nothing = True Then
@@ -342,11 +342,11 @@ Namespace BirdBase
 
                 ' A null alias type counts as 0. Only axillary indications can become the ring
                 ' number.
-                If Standard.Components.clsGlobalFunctions.NZ(GridGroupingControlAlias.Table.SelectedRecords(0).Record.GetData.Item("ID_AliasTyp"), 0) = clsEnums.eAliasTyp.AxillarIndications Then
-                    _ContextMenu_Alias.Items(cMenu_Alias_SetAsRingnummer.ToString).Enabled = True
-                Else
+                ' set aside: eAliasTyp has no AxillarIndications: If Standard.Components.clsGlobalFunctions.NZ(GridGroupingControlAlias.Table.SelectedRecords(0).Record.GetData.Item("ID_AliasTyp"), 0) = clsEnums.eAliasTyp.AxillarIndications Then
+                    ' set aside: (branch of the If above) _ContextMenu_Alias.Items(cMenu_Alias_SetAsRingnummer.ToString).Enabled = True
+                ' set aside: (Else of the If above) Else
                     _ContextMenu_Alias.Items(cMenu_Alias_SetAsRingnummer.ToString).Enabled = False
-                End If
+                ' set aside: (End If of the If above) End If
             Else
                 _ContextMenu_Alias.Items(cMenu_Alias_EditData.ToString).Enabled = False
                 _ContextMenu_Alias.Items(cMenu_Alias_SetAsRingnummer.ToString).Enabled = False

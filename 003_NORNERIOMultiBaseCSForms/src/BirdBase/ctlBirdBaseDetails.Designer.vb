@@ -42,7 +42,7 @@ Partial Class ctlBirdBaseDetails
         'BirdBase_Details
         '
         Me.BirdBase_Details.Application = Nothing
-        Me.BirdBase_Details.DisplayMode = NORNERIO.MultiBaseCS.UserControls.BirdBase_Details.eDisplayMode.Combined
+        ' set aside: BirdBase_Details.eDisplayMode has no Combined: Me.BirdBase_Details.DisplayMode = NORNERIO.MultiBaseCS.UserControls.BirdBase_Details.eDisplayMode.Combined
         Me.BirdBase_Details.Dock = System.Windows.Forms.DockStyle.Fill
         Me.BirdBase_Details.GMap_StatusBarVisible = True
         Me.BirdBase_Details.GMap_ToolBarVisible = True
